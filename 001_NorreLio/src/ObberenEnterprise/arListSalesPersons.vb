@@ -1,0 +1,10 @@
+Namespace NorreLio.ObberenEnterprise
+''' <summary>
+''' Layout, data binding and the CoName and ReportFooter parameters are all set in
+''' InitializeComponent.
+''' </summary>
+Public Class arListSalesPersons
+
+
+End Class
+End Namespace

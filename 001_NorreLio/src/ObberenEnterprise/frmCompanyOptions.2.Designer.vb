@@ -1,0 +1,76 @@
+Namespace NorreLio.ObberenEnterprise
+Partial Class frmCompanyOptions
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents optAPGRVAccrual As System.Windows.Forms.RadioButton
+	Friend WithEvents tbNamingConventions As System.Windows.Forms.TabControl
+	Friend WithEvents TabPage25 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox24 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label282 As System.Windows.Forms.Label
+    Friend WithEvents txtOperatingProfitLabel As System.Windows.Forms.TextBox
+    Friend WithEvents Label285 As System.Windows.Forms.Label
+    Friend WithEvents txtGrossProfitLabel As System.Windows.Forms.TextBox
+    Friend WithEvents Label286 As System.Windows.Forms.Label
+    Friend WithEvents txtProfitLossBeforeTaxLabel As System.Windows.Forms.TextBox
+    Friend WithEvents Label287 As System.Windows.Forms.Label
+    Friend WithEvents txtProfitLossAfterTaxLabel As System.Windows.Forms.TextBox
+    Friend WithEvents Label261 As System.Windows.Forms.Label
+    Friend WithEvents txtAssetLocationLabel3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label262 As System.Windows.Forms.Label
+    Friend WithEvents txtAssetLocationLabel2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label263 As System.Windows.Forms.Label
+    Friend WithEvents txtAssetLocationLabel1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtUnitCost As System.Windows.Forms.TextBox
+    Friend WithEvents txtBuyoutCostEdit As System.Windows.Forms.TextBox
+    Friend WithEvents Label254 As System.Windows.Forms.Label
+    Friend WithEvents Label253 As System.Windows.Forms.Label
+    Friend WithEvents Label247 As System.Windows.Forms.Label
+    Friend WithEvents txtContact2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label246 As System.Windows.Forms.Label
+    Friend WithEvents txtContact As System.Windows.Forms.TextBox
+    Friend WithEvents chkBusinessNoMandatory As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPostalMandatory As System.Windows.Forms.CheckBox
+    Friend WithEvents chkStateProvMandatory As System.Windows.Forms.CheckBox
+    Friend WithEvents Label153 As System.Windows.Forms.Label
+    Friend WithEvents txtNameDepMethod5 As System.Windows.Forms.TextBox
+	Friend WithEvents Label149 As System.Windows.Forms.Label
+	Friend WithEvents txtNameDepMethod4 As System.Windows.Forms.TextBox
+	Friend WithEvents Label150 As System.Windows.Forms.Label
+	Friend WithEvents txtNameDepMethod3 As System.Windows.Forms.TextBox
+	Friend WithEvents Label151 As System.Windows.Forms.Label
+	Friend WithEvents txtNameDepMethod2 As System.Windows.Forms.TextBox
+	Friend WithEvents Label152 As System.Windows.Forms.Label
+	Friend WithEvents txtNameDepMethod1 As System.Windows.Forms.TextBox
+	Friend WithEvents Label132 As System.Windows.Forms.Label
+	Friend WithEvents txtNameVoucher As System.Windows.Forms.TextBox
+	Friend WithEvents Label218 As System.Windows.Forms.Label
+	Friend WithEvents txtNameVendInv As System.Windows.Forms.TextBox
+	Friend WithEvents Label219 As System.Windows.Forms.Label
+	Friend WithEvents txtNameOpen As System.Windows.Forms.TextBox
+	Friend WithEvents Label214 As System.Windows.Forms.Label
+	Friend WithEvents txtNameRecord As System.Windows.Forms.TextBox
+	Friend WithEvents Label162 As System.Windows.Forms.Label
+	Friend WithEvents Label161 As System.Windows.Forms.Label
+	Friend WithEvents Label160 As System.Windows.Forms.Label
+	Friend WithEvents Label159 As System.Windows.Forms.Label
+	Friend WithEvents Label158 As System.Windows.Forms.Label
+	Friend WithEvents Label157 As System.Windows.Forms.Label
+	Friend WithEvents Label156 As System.Windows.Forms.Label
+    Friend WithEvents txtNameVendors As System.Windows.Forms.TextBox
+    Friend WithEvents txtNameCustomers As System.Windows.Forms.TextBox
+    Friend WithEvents txtNameCheque As System.Windows.Forms.TextBox
+	Friend WithEvents txtNameBusiness As System.Windows.Forms.TextBox
+	Friend WithEvents txtNamePostal As System.Windows.Forms.TextBox
+	Friend WithEvents txtNameState As System.Windows.Forms.TextBox
+    Friend WithEvents tbAcctClassNamingConventions As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox107 As System.Windows.Forms.GroupBox
+	Friend WithEvents flxNamingConventions As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Label315 As System.Windows.Forms.Label
+    Friend WithEvents chkCenterBM As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBinLocations As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox106 As System.Windows.Forms.GroupBox
+	Friend WithEvents gbObberenFTP As System.Windows.Forms.GroupBox
+    Friend WithEvents txtObberenFTPPath As System.Windows.Forms.TextBox
+    Friend WithEvents lblObberenFTPPath As System.Windows.Forms.Label
+End Class
+End Namespace

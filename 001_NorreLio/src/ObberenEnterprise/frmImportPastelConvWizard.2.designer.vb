@@ -1,0 +1,69 @@
+Namespace NorreLio.ObberenEnterprise
+Partial Class frmImportPastelConvWizard
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblWizProjectsData As System.Windows.Forms.Label
+    Friend WithEvents chkWizProjects As System.Windows.Forms.CheckBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents pnlWizHistoryGLTran As System.Windows.Forms.Panel
+    Friend WithEvents lblMsgImportGLTranHist As System.Windows.Forms.Label
+    Friend WithEvents Panel22 As System.Windows.Forms.Panel
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents gbLinkedAcc As System.Windows.Forms.GroupBox
+    Friend WithEvents cboAcctARc As C1.Win.C1List.C1Combo
+    Friend WithEvents cboAcctAPc As C1.Win.C1List.C1Combo
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtDescARc As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtDescAPc As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cboGL As System.Windows.Forms.ComboBox
+    Friend WithEvents btnImportGLTranHist As System.Windows.Forms.Button
+    Friend WithEvents Panel23 As System.Windows.Forms.Panel
+    Friend WithEvents chkWizGLTranHist As System.Windows.Forms.CheckBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents pnlWizOpenItems As System.Windows.Forms.Panel
+    Friend WithEvents Panel19 As System.Windows.Forms.Panel
+    Friend WithEvents chkOpenPO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkOpenSO As System.Windows.Forms.CheckBox
+    Friend WithEvents lblNonStockItems As System.Windows.Forms.Label
+    Friend WithEvents chkInvValues As System.Windows.Forms.CheckBox
+    Friend WithEvents chkOpenItemVend As System.Windows.Forms.CheckBox
+    Friend WithEvents chkOpenItemCust As System.Windows.Forms.CheckBox
+    Friend WithEvents btnImportOpenItems As System.Windows.Forms.Button
+    Friend WithEvents lblMsgImportOpenItems As System.Windows.Forms.Label
+    Friend WithEvents Panel27 As System.Windows.Forms.Panel
+    Friend WithEvents chkWizOpenItem As System.Windows.Forms.CheckBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents pnlWizHistoryCustInv As System.Windows.Forms.Panel
+    Friend WithEvents lblMsgImportCustInvHist As System.Windows.Forms.Label
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents btnImportCustInvHist As System.Windows.Forms.Button
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents chkWizCustInvHist As System.Windows.Forms.CheckBox
+    Friend WithEvents lblWizCustInvHist As System.Windows.Forms.Label
+    Friend WithEvents pnlWizImportCustomers As System.Windows.Forms.Panel
+    Friend WithEvents flxImportCustomers As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents gbCustLocations As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwCustLocations As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader10 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader11 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader27 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents gbCustCategories As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwCustCategories As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents lblWizImportCustData As System.Windows.Forms.Label
+    Friend WithEvents chkWizImportCust As System.Windows.Forms.CheckBox
+    Friend WithEvents lblImportCustomers As System.Windows.Forms.Label
+    Friend WithEvents pnlWizMapCurrencyCodes As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+End Class
+End Namespace

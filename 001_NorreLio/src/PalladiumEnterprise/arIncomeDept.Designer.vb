@@ -1,0 +1,589 @@
+Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class arIncomeDept
+    Inherits GrapeCity.ActiveReports.SectionReport
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'NOTE: The following procedure is required by the ActiveReports Designer
+    'It can be modified using the ActiveReports Designer.
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arIncomeDept))
+        Me.Section3 = New GrapeCity.ActiveReports.SectionReportModel.Detail()
+        Me.Balance1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Balance2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.SubAccBalance1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.UnboundString2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Section1 = New GrapeCity.ActiveReports.SectionReportModel.ReportHeader()
+        Me.Section4 = New GrapeCity.ActiveReports.SectionReportModel.ReportFooter()
+        Me.Section2 = New GrapeCity.ActiveReports.SectionReportModel.PageHeader()
+        Me.CoName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Text6 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Text3 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.ReportInfo1 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+        Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
+        Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+        Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
+        Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
+        Me.GroupSeqTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.GroupSeqTotal2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
+        Me.GroupTypeDesc1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
+        Me.Grouptotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.GroupTypeDescTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.GroupHeaderSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
+        Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.GroupFooterSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
+        Me.DsBalSheet1 = New dsBalSheet()
+        Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.Department = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.DisplayAccCode = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.Currency = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.GrossProfit = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.OperatingProfit = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.ProfitBeforeTax = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.ProfitAfterTax = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        CType(Me.Balance1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Balance2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SubAccBalance1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.UnboundString2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CoName1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Text6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Text3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ReportInfo1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Text14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ReportInfo2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GroupSeqTotal1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GroupSeqTotal2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GroupTypeDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Grouptotal1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GroupTypeDescTotal1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.AccountClass1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DsBalSheet1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        '
+        'Section3
+        '
+        Me.Section3.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.Balance1, Me.Balance2, Me.SubAccBalance1, Me.UnboundString2})
+        Me.Section3.Height = 0.1744095!
+        Me.Section3.KeepTogether = True
+        Me.Section3.Name = "Section3"
+        '
+        'Balance1
+        '
+        Me.Balance1.CanGrow = False
+        Me.Balance1.DataField = "Balance"
+        Me.Balance1.Height = 0.1744095!
+        Me.Balance1.Left = 6.0!
+        Me.Balance1.Name = "Balance1"
+        Me.Balance1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+        Me.Balance1.ShrinkToFit = True
+        Me.Balance1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+    "space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
+        Me.Balance1.Text = "Balance"
+        Me.Balance1.Top = -0.03149606!
+        Me.Balance1.Width = 1.667!
+        '
+        'Balance2
+        '
+        Me.Balance2.CanGrow = False
+        Me.Balance2.DataField = "Balance"
+        Me.Balance2.Height = 0.1744095!
+        Me.Balance2.Left = 4.166667!
+        Me.Balance2.Name = "Balance2"
+        Me.Balance2.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+        Me.Balance2.ShrinkToFit = True
+        Me.Balance2.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+    "space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
+        Me.Balance2.Text = "Balance"
+        Me.Balance2.Top = -0.03149606!
+        Me.Balance2.Width = 1.777333!
+        '
+        'SubAccBalance1
+        '
+        Me.SubAccBalance1.CanGrow = False
+        Me.SubAccBalance1.DataField = "SubAccBalance"
+        Me.SubAccBalance1.Height = 0.1744095!
+        Me.SubAccBalance1.Left = 6.0!
+        Me.SubAccBalance1.Name = "SubAccBalance1"
+        Me.SubAccBalance1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+        Me.SubAccBalance1.ShrinkToFit = True
+        Me.SubAccBalance1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+    "space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
+        Me.SubAccBalance1.Text = "SubAccBalance"
+        Me.SubAccBalance1.Top = -0.03149606!
+        Me.SubAccBalance1.Width = 1.667!
+        '
+        'UnboundString2
+        '
+        Me.UnboundString2.CanGrow = False
+        Me.UnboundString2.DataField = "'= [@UnboundString2]"
+        Me.UnboundString2.Height = 0.1744095!
+        Me.UnboundString2.Left = 0.9166667!
+        Me.UnboundString2.Name = "UnboundString2"
+        Me.UnboundString2.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
+        Me.UnboundString2.Text = "'= [@UnboundString2]"
+        Me.UnboundString2.Top = -0.03149606!
+        Me.UnboundString2.Width = 3.197917!
+        '
+        'Section1
+        '
+        Me.Section1.Height = 0.1527778!
+        Me.Section1.Name = "Section1"
+        Me.Section1.Visible = False
+        '
+        'Section4
+        '
+        Me.Section4.Height = 0.1840278!
+        Me.Section4.KeepTogether = True
+        Me.Section4.Name = "Section4"
+        Me.Section4.Visible = False
+        '
+        'Section2
+        '
+        Me.Section2.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.CoName1, Me.Text6, Me.Text3, Me.ReportInfo1})
+        Me.Section2.Height = 0.9590278!
+        Me.Section2.Name = "Section2"
+        '
+        'CoName1
+        '
+        Me.CoName1.CanGrow = False
+        Me.CoName1.DataField = "=param:CoName"
+        Me.CoName1.Height = 0.2496667!
+        Me.CoName1.Left = 0.1666667!
+        Me.CoName1.Name = "CoName1"
+        Me.CoName1.Style = "background-color: White; color: Black; font-size: 14pt; font-weight: bold; text-" & _
+    "align: left"
+        Me.CoName1.Text = "Company Name"
+        Me.CoName1.Top = 0.08333334!
+        Me.CoName1.Width = 7.500334!
+        '
+        'Text6
+        '
+        Me.Text6.DataField = "=""Departmental Income Statement "" + param:StartDate + "" to "" + param:FinishDate " &
+    "+ "" "" + param:Currency"
+        Me.Text6.Height = 0.1666667!
+        Me.Text6.HyperLink = Nothing
+        Me.Text6.Left = 0.1666667!
+        Me.Text6.Name = "Text6"
+        Me.Text6.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
+        Me.Text6.Text = "Departmental Income Statement"
+        Me.Text6.Top = 0.3333333!
+        Me.Text6.Width = 7.500334!
+        '
+        'Text3
+        '
+        Me.Text3.DataField = "=param:Department"
+        Me.Text3.Height = 0.156!
+        Me.Text3.HyperLink = Nothing
+        Me.Text3.Left = 0.167!
+        Me.Text3.Name = "Text3"
+        Me.Text3.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
+        Me.Text3.Text = "{?Department}"
+        Me.Text3.Top = 0.5!
+        Me.Text3.Width = 7.5!
+        '
+        'ReportInfo1
+        '
+        Me.ReportInfo1.FormatString = "Page {PageNumber} of {PageCount}"
+        Me.ReportInfo1.Height = 0.1979167!
+        Me.ReportInfo1.Left = 0.1669998!
+        Me.ReportInfo1.Name = "ReportInfo1"
+        Me.ReportInfo1.Style = "text-align: right"
+        Me.ReportInfo1.Top = 0.08346457!
+        Me.ReportInfo1.Width = 7.499535!
+        '
+        'Section5
+        '
+        Me.Section5.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.Text14, Me.ReportInfo2})
+        Me.Section5.Height = 0.29375!
+        Me.Section5.Name = "Section5"
+        '
+        'Text14
+        '
+        Me.Text14.DataField = "=param:Footer"
+        Me.Text14.Height = 0.1534722!
+        Me.Text14.HyperLink = Nothing
+        Me.Text14.Left = 0.1670001!
+        Me.Text14.Name = "Text14"
+        Me.Text14.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+        Me.Text14.ShrinkToFit = True
+        Me.Text14.Style = "background-color: White; color: DimGray; font-size: 8pt; font-style: italic; text" & _
+    "-align: right; white-space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowra" & _
+    "p"
+        Me.Text14.Text = "Powered by Northwind Systems Co® - ©2017 (www.northwind.example)"
+        Me.Text14.Top = 0.08333334!
+        Me.Text14.Width = 7.499666!
+        '
+        'ReportInfo2
+        '
+        Me.ReportInfo2.FormatString = "Printed On: {RunDateTime:}"
+        Me.ReportInfo2.Height = 0.1979167!
+        Me.ReportInfo2.Left = 0.167!
+        Me.ReportInfo2.Name = "ReportInfo2"
+        Me.ReportInfo2.Style = ""
+        Me.ReportInfo2.Top = 0.08346457!
+        Me.ReportInfo2.Width = 7.5!
+        '
+        'GroupHeaderSection2
+        '
+        Me.GroupHeaderSection2.DataField = "GroupSeq"
+        Me.GroupHeaderSection2.Height = 0.1598425!
+        Me.GroupHeaderSection2.KeepTogether = True
+        Me.GroupHeaderSection2.Name = "GroupHeaderSection2"
+        Me.GroupHeaderSection2.Visible = False
+        '
+        'GroupFooterSection2
+        '
+        Me.GroupFooterSection2.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.GroupSeqTotal1, Me.GroupSeqTotal2})
+        Me.GroupFooterSection2.Height = 0.3090278!
+        Me.GroupFooterSection2.KeepTogether = True
+        Me.GroupFooterSection2.Name = "GroupFooterSection2"
+        '
+        'GroupSeqTotal1
+        '
+        Me.GroupSeqTotal1.CanGrow = False
+        Me.GroupSeqTotal1.Height = 0.1847769!
+        Me.GroupSeqTotal1.Left = 0.167!
+        Me.GroupSeqTotal1.Name = "GroupSeqTotal1"
+        Me.GroupSeqTotal1.Style = "background-color: White; color: Black; font-size: 9pt; font-weight: bold; text-a" & _
+    "lign: left"
+        Me.GroupSeqTotal1.Text = "'= [@GroupSeqDesc]"
+        Me.GroupSeqTotal1.Top = 0.08333334!
+        Me.GroupSeqTotal1.Width = 7.5!
+        '
+        'GroupSeqTotal2
+        '
+        Me.GroupSeqTotal2.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.GroupSeqTotal2.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.GroupSeqTotal2.CanGrow = False
+        Me.GroupSeqTotal2.DataField = "'= [@GroupSeqTotal]"
+        Me.GroupSeqTotal2.Height = 0.1847769!
+        Me.GroupSeqTotal2.Left = 6.0!
+        Me.GroupSeqTotal2.Name = "GroupSeqTotal2"
+        Me.GroupSeqTotal2.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+        Me.GroupSeqTotal2.ShrinkToFit = True
+        Me.GroupSeqTotal2.Style = "background-color: White; color: Black; font-size: 9pt; font-weight: bold; text-al" & _
+    "ign: right; white-space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
+        Me.GroupSeqTotal2.Text = "'= [@GroupSeqTotal]"
+        Me.GroupSeqTotal2.Top = 0.08333334!
+        Me.GroupSeqTotal2.Width = 1.667!
+        '
+        'GroupHeaderSection1
+        '
+        Me.GroupHeaderSection1.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.GroupTypeDesc1})
+        Me.GroupHeaderSection1.DataField = "Type"
+        Me.GroupHeaderSection1.Height = 0.2784722!
+        Me.GroupHeaderSection1.KeepTogether = True
+        Me.GroupHeaderSection1.Name = "GroupHeaderSection1"
+        '
+        'GroupTypeDesc1
+        '
+        Me.GroupTypeDesc1.CanGrow = False
+        Me.GroupTypeDesc1.DataField = "'= [@GroupTypeDesc]"
+        Me.GroupTypeDesc1.Height = 0.1534722!
+        Me.GroupTypeDesc1.Left = 0.167!
+        Me.GroupTypeDesc1.Name = "GroupTypeDesc1"
+        Me.GroupTypeDesc1.Style = "background-color: White; color: Black; font-size: 8pt; font-weight: bold; text-al" & _
+    "ign: left"
+        Me.GroupTypeDesc1.Text = "'= [@GroupTypeDesc]"
+        Me.GroupTypeDesc1.Top = 0.08333334!
+        Me.GroupTypeDesc1.Width = 7.5!
+        '
+        'GroupFooterSection1
+        '
+        Me.GroupFooterSection1.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.GroupTypeDescTotal1, Me.Grouptotal1})
+        Me.GroupFooterSection1.Height = 0.3138889!
+        Me.GroupFooterSection1.KeepTogether = True
+        Me.GroupFooterSection1.Name = "GroupFooterSection1"
+        '
+        'Grouptotal1
+        '
+        Me.Grouptotal1.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Grouptotal1.CanGrow = False
+        Me.Grouptotal1.DataField = "Balance"
+        Me.Grouptotal1.Height = 0.1804462!
+        Me.Grouptotal1.Left = 6.0!
+        Me.Grouptotal1.Name = "Grouptotal1"
+        Me.Grouptotal1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+        Me.Grouptotal1.ShrinkToFit = True
+        Me.Grouptotal1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-sp" & _
+    "ace: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
+        Me.Grouptotal1.SummaryGroup = "GroupHeaderSection1"
+        Me.Grouptotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
+        Me.Grouptotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
+        Me.Grouptotal1.Text = "{#Grouptotal}"
+        Me.Grouptotal1.Top = 0.08333334!
+        Me.Grouptotal1.Width = 1.667!
+        '
+        'GroupTypeDescTotal1
+        '
+        Me.GroupTypeDescTotal1.CanGrow = False
+        Me.GroupTypeDescTotal1.Height = 0.1804462!
+        Me.GroupTypeDescTotal1.Left = 0.167!
+        Me.GroupTypeDescTotal1.Name = "GroupTypeDescTotal1"
+        Me.GroupTypeDescTotal1.Style = "background-color: White; color: Black; font-size: 8pt; font-weight: bold; text-a" & _
+    "lign: left"
+        Me.GroupTypeDescTotal1.Text = "'= [@GroupTypeDescTotal]"
+        Me.GroupTypeDescTotal1.Top = 0.08333334!
+        Me.GroupTypeDescTotal1.Width = 7.5!
+        '
+        'GroupHeaderSection3
+        '
+        Me.GroupHeaderSection3.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.AccountClass1})
+        Me.GroupHeaderSection3.DataField = "intAccClass"
+        Me.GroupHeaderSection3.Height = 0.2368056!
+        Me.GroupHeaderSection3.KeepTogether = True
+        Me.GroupHeaderSection3.Name = "GroupHeaderSection3"
+        '
+        'AccountClass1
+        '
+        Me.AccountClass1.CanGrow = False
+        Me.AccountClass1.DataField = "AccountClass"
+        Me.AccountClass1.Height = 0.1534722!
+        Me.AccountClass1.Left = 0.5!
+        Me.AccountClass1.Name = "AccountClass1"
+        Me.AccountClass1.Style = "background-color: White; color: Black; font-size: 8pt; font-weight: bold; text-a" & _
+    "lign: left"
+        Me.AccountClass1.Text = "AccountClass"
+        Me.AccountClass1.Top = 0.08333334!
+        Me.AccountClass1.Width = 7.167!
+        '
+        'GroupFooterSection3
+        '
+        Me.GroupFooterSection3.Height = 0.1527778!
+        Me.GroupFooterSection3.KeepTogether = True
+        Me.GroupFooterSection3.Name = "GroupFooterSection3"
+        Me.GroupFooterSection3.Visible = False
+        '
+        'DsBalSheet1
+        '
+        Me.DsBalSheet1.DataSetName = "dsBalSheet"
+        Me.DsBalSheet1.SchemaSerializationMode = System.Data.SchemaSerializationMode.IncludeSchema
+        '
+        'CoName
+        '
+        Me.CoName.DefaultValue = ""
+        Me.CoName.Key = "CoName"
+        Me.CoName.Prompt = Nothing
+        Me.CoName.PromptUser = False
+        Me.CoName.QueryCreated = False
+        Me.CoName.Tag = Nothing
+        Me.CoName.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'StartDate
+        '
+        Me.StartDate.DefaultValue = ""
+        Me.StartDate.Key = "StartDate"
+        Me.StartDate.Prompt = Nothing
+        Me.StartDate.PromptUser = False
+        Me.StartDate.QueryCreated = False
+        Me.StartDate.Tag = Nothing
+        Me.StartDate.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'FinishDate
+        '
+        Me.FinishDate.DefaultValue = ""
+        Me.FinishDate.Key = "FinishDate"
+        Me.FinishDate.Prompt = Nothing
+        Me.FinishDate.PromptUser = False
+        Me.FinishDate.QueryCreated = False
+        Me.FinishDate.Tag = Nothing
+        Me.FinishDate.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'Department
+        '
+        Me.Department.DefaultValue = ""
+        Me.Department.Key = "Department"
+        Me.Department.Prompt = Nothing
+        Me.Department.PromptUser = False
+        Me.Department.QueryCreated = False
+        Me.Department.Tag = Nothing
+        Me.Department.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'DisplayAccCode
+        '
+        Me.DisplayAccCode.DefaultValue = ""
+        Me.DisplayAccCode.Key = "DisplayAccCode"
+        Me.DisplayAccCode.Prompt = Nothing
+        Me.DisplayAccCode.PromptUser = False
+        Me.DisplayAccCode.QueryCreated = False
+        Me.DisplayAccCode.Tag = Nothing
+        Me.DisplayAccCode.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[Boolean]
+        '
+        'DecimalPlaces
+        '
+        Me.DecimalPlaces.DefaultValue = "0"
+        Me.DecimalPlaces.Key = "DecimalPlaces"
+        Me.DecimalPlaces.Prompt = Nothing
+        Me.DecimalPlaces.PromptUser = False
+        Me.DecimalPlaces.QueryCreated = False
+        Me.DecimalPlaces.Tag = Nothing
+        Me.DecimalPlaces.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'Footer
+        '
+        Me.Footer.DefaultValue = ""
+        Me.Footer.Key = "Footer"
+        Me.Footer.Prompt = Nothing
+        Me.Footer.PromptUser = False
+        Me.Footer.QueryCreated = False
+        Me.Footer.Tag = Nothing
+        Me.Footer.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'Currency
+        '
+        Me.Currency.DefaultValue = ""
+        Me.Currency.Key = "Currency"
+        Me.Currency.Prompt = Nothing
+        Me.Currency.PromptUser = False
+        Me.Currency.QueryCreated = False
+        Me.Currency.Tag = Nothing
+        Me.Currency.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'GrossProfit
+        '
+        Me.GrossProfit.DefaultValue = ""
+        Me.GrossProfit.Key = "GrossProfit"
+        Me.GrossProfit.Prompt = Nothing
+        Me.GrossProfit.PromptUser = False
+        Me.GrossProfit.QueryCreated = False
+        Me.GrossProfit.Tag = Nothing
+        Me.GrossProfit.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'OperatingProfit
+        '
+        Me.OperatingProfit.DefaultValue = ""
+        Me.OperatingProfit.Key = "OperatingProfit"
+        Me.OperatingProfit.Prompt = Nothing
+        Me.OperatingProfit.PromptUser = False
+        Me.OperatingProfit.QueryCreated = False
+        Me.OperatingProfit.Tag = Nothing
+        Me.OperatingProfit.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'ProfitBeforeTax
+        '
+        Me.ProfitBeforeTax.DefaultValue = ""
+        Me.ProfitBeforeTax.Key = "ProfitBeforeTax"
+        Me.ProfitBeforeTax.Prompt = Nothing
+        Me.ProfitBeforeTax.PromptUser = False
+        Me.ProfitBeforeTax.QueryCreated = False
+        Me.ProfitBeforeTax.Tag = Nothing
+        Me.ProfitBeforeTax.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'ProfitAfterTax
+        '
+        Me.ProfitAfterTax.DefaultValue = ""
+        Me.ProfitAfterTax.Key = "ProfitAfterTax"
+        Me.ProfitAfterTax.Prompt = Nothing
+        Me.ProfitAfterTax.PromptUser = False
+        Me.ProfitAfterTax.QueryCreated = False
+        Me.ProfitAfterTax.Tag = Nothing
+        Me.ProfitAfterTax.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'arIncomeDept
+        '
+        Me.MasterReport = False
+        Me.DataMember = "tblBalSheet"
+        Me.DataSource = Me.DsBalSheet1
+        Me.PageSettings.DefaultPaperSize = False
+        Me.PageSettings.Margins.Bottom = 0.1930556!
+        Me.PageSettings.Margins.Left = 0.2368056!
+        Me.PageSettings.Margins.Right = 0.2381945!
+        Me.PageSettings.Margins.Top = 0.1666667!
+        Me.PageSettings.Orientation = GrapeCity.ActiveReports.Document.Section.PageOrientation.Portrait
+        Me.PageSettings.PaperHeight = 11.69291!
+        Me.PageSettings.PaperKind = System.Drawing.Printing.PaperKind.A4
+        Me.PageSettings.PaperWidth = 8.267716!
+        Me.Parameters.AddRange(New GrapeCity.ActiveReports.SectionReportModel.Parameter() {Me.CoName, Me.StartDate, Me.FinishDate, Me.Department, Me.DisplayAccCode, Me.DecimalPlaces, Me.Footer, Me.Currency, Me.GrossProfit, Me.OperatingProfit, Me.ProfitBeforeTax, Me.ProfitAfterTax})
+        Me.PrintWidth = 7.791667!
+        Me.Sections.Add(Me.Section1)
+        Me.Sections.Add(Me.Section2)
+        Me.Sections.Add(Me.GroupHeaderSection2)
+        Me.Sections.Add(Me.GroupHeaderSection1)
+        Me.Sections.Add(Me.GroupHeaderSection3)
+        Me.Sections.Add(Me.Section3)
+        Me.Sections.Add(Me.GroupFooterSection3)
+        Me.Sections.Add(Me.GroupFooterSection1)
+        Me.Sections.Add(Me.GroupFooterSection2)
+        Me.Sections.Add(Me.Section5)
+        Me.Sections.Add(Me.Section4)
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-style: normal; text-decoration: none; font-weight: normal; color" & _
+            ": Black; ddo-char-set: 186; font-size: 8pt", "Normal"))
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-size: 16pt; font-weight: bold", "Heading1", "Normal"))
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Times New Roman; font-size: 14pt; font-weight: bold; font-style: ita" & _
+            "lic", "Heading2", "Normal"))
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-size: 13pt; font-weight: bold", "Heading3", "Normal"))
+        CType(Me.Balance1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Balance2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SubAccBalance1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.UnboundString2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CoName1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Text6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Text3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ReportInfo1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Text14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ReportInfo2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GroupSeqTotal1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GroupSeqTotal2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GroupTypeDesc1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Grouptotal1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GroupTypeDescTotal1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.AccountClass1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DsBalSheet1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+
+    Private WithEvents Section3 As GrapeCity.ActiveReports.SectionReportModel.Detail
+    Private WithEvents Balance1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Balance2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents SubAccBalance1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents UnboundString2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Section1 As GrapeCity.ActiveReports.SectionReportModel.ReportHeader
+    Private WithEvents Section4 As GrapeCity.ActiveReports.SectionReportModel.ReportFooter
+    Private WithEvents Section2 As GrapeCity.ActiveReports.SectionReportModel.PageHeader
+    Private WithEvents CoName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Text6 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Text3 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
+    Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents GroupHeaderSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
+    Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
+    Private WithEvents GroupSeqTotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupSeqTotal2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
+    Private WithEvents GroupTypeDesc1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
+    Private WithEvents Grouptotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupTypeDescTotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupHeaderSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
+    Private WithEvents AccountClass1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupFooterSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
+    Friend WithEvents DsBalSheet1 As dsBalSheet
+    Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents Department As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents DisplayAccCode As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Friend WithEvents Currency As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents GrossProfit As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents OperatingProfit As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents ProfitBeforeTax As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents ProfitAfterTax As GrapeCity.ActiveReports.SectionReportModel.Parameter
+End Class
+End Namespace

@@ -1,0 +1,559 @@
+Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class arInvTargets
+    Inherits GrapeCity.ActiveReports.SectionReport
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'NOTE: The following procedure is required by the ActiveReports Designer
+    'It can be modified using the ActiveReports Designer.
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arInvTargets))
+        Me.Section3 = New GrapeCity.ActiveReports.SectionReportModel.Detail()
+        Me.Number1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Description1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.AnnualTarget1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.PeriodTarget1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.PeriodSales1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Variance1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Section1 = New GrapeCity.ActiveReports.SectionReportModel.ReportHeader()
+        Me.Section4 = New GrapeCity.ActiveReports.SectionReportModel.ReportFooter()
+        Me.SumofAnnualTarget1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.SumofPeriodTarget1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.SumofPeriodSales1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.SumofVariance1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Section2 = New GrapeCity.ActiveReports.SectionReportModel.PageHeader()
+        Me.CoName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+        Me.Text10 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Text11 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.ReportInfo1 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+        Me.Label1 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Label2 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Label3 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Label4 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Label5 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Label6 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
+        Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+        Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+        Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.ReportPara = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.DsInvTargets1 = New NorreLio.PalladiumEnterprise.dsInvTargets()
+        Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.BudgetStart = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        Me.BudgetFinish = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+        CType(Me.Number1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.AnnualTarget1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PeriodTarget1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PeriodSales1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Variance1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SumofAnnualTarget1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SumofPeriodTarget1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SumofPeriodSales1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SumofVariance1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CoName1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Text10, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Text11, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ReportInfo1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Text14, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ReportInfo2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DsInvTargets1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        '
+        'Detail
+        '
+        Me.Section3.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.Number1, Me.Description1, Me.AnnualTarget1, Me.PeriodTarget1, Me.PeriodSales1, Me.Variance1})
+        Me.Section3.Height = 0.15!
+        Me.Section3.KeepTogether = True
+        Me.Section3.Name = "Section3"
+        '
+        'Number1
+        '
+        Me.Number1.DataField = "Number"
+        Me.Number1.Height = 0.15!
+        Me.Number1.Left = 0.083!
+        Me.Number1.Name = "Number1"
+        Me.Number1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left; white-s" & _
+            "pace: nowrap; ddo-wrap-mode: nowrap"
+        Me.Number1.Text = "Number"
+        Me.Number1.Top = 0.0!
+        Me.Number1.Width = 1.302417!
+        '
+        'Description1
+        '
+        Me.Description1.DataField = "Description"
+        Me.Description1.Height = 0.15!
+        Me.Description1.Left = 1.457!
+        Me.Description1.Name = "Description1"
+        Me.Description1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left; white-s" & _
+            "pace: inherit; ddo-wrap-mode: inherit"
+        Me.Description1.Text = "Description"
+        Me.Description1.Top = 0.0!
+        Me.Description1.Width = 2.356!
+        '
+        'AnnualTarget1
+        '
+        Me.AnnualTarget1.CanGrow = False
+        Me.AnnualTarget1.DataField = "AnnualTarget"
+        Me.AnnualTarget1.Height = 0.15!
+        Me.AnnualTarget1.Left = 3.875!
+        Me.AnnualTarget1.Name = "AnnualTarget1"
+        Me.AnnualTarget1.OutputFormat = resources.GetString("AnnualTarget1.OutputFormat")
+        Me.AnnualTarget1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.AnnualTarget1.Text = "AnnualTarget"
+        Me.AnnualTarget1.Top = 0.0!
+        Me.AnnualTarget1.Width = 0.9370003!
+        '
+        'PeriodTarget1
+        '
+        Me.PeriodTarget1.CanGrow = False
+        Me.PeriodTarget1.DataField = "PeriodTarget"
+        Me.PeriodTarget1.Height = 0.15!
+        Me.PeriodTarget1.Left = 4.854!
+        Me.PeriodTarget1.Name = "PeriodTarget1"
+        Me.PeriodTarget1.OutputFormat = resources.GetString("PeriodTarget1.OutputFormat")
+        Me.PeriodTarget1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.PeriodTarget1.Text = "PeriodTarget"
+        Me.PeriodTarget1.Top = 0.0!
+        Me.PeriodTarget1.Width = 0.9794998!
+        '
+        'PeriodSales1
+        '
+        Me.PeriodSales1.CanGrow = False
+        Me.PeriodSales1.DataField = "PeriodSales"
+        Me.PeriodSales1.Height = 0.15!
+        Me.PeriodSales1.Left = 5.896!
+        Me.PeriodSales1.Name = "PeriodSales1"
+        Me.PeriodSales1.OutputFormat = resources.GetString("PeriodSales1.OutputFormat")
+        Me.PeriodSales1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.PeriodSales1.Text = "PeriodSales"
+        Me.PeriodSales1.Top = 0.0!
+        Me.PeriodSales1.Width = 0.9375!
+        '
+        'Variance1
+        '
+        Me.Variance1.CanGrow = False
+        Me.Variance1.DataField = "Variance"
+        Me.Variance1.Height = 0.15!
+        Me.Variance1.Left = 6.876!
+        Me.Variance1.Name = "Variance1"
+        Me.Variance1.OutputFormat = resources.GetString("Variance1.OutputFormat")
+        Me.Variance1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.Variance1.Text = "Variance"
+        Me.Variance1.Top = 0.0!
+        Me.Variance1.Width = 0.9794998!
+        '
+        'ReportHeader
+        '
+        Me.Section1.Height = 0.1527778!
+        Me.Section1.Name = "Section1"
+        Me.Section1.Visible = False
+        '
+        'ReportFooter
+        '
+        Me.Section4.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.SumofAnnualTarget1, Me.SumofPeriodTarget1, Me.SumofPeriodSales1, Me.SumofVariance1})
+        Me.Section4.Height = 0.3402778!
+        Me.Section4.KeepTogether = True
+        Me.Section4.Name = "Section4"
+        '
+        'SumofAnnualTarget1
+        '
+        Me.SumofAnnualTarget1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.[Double]
+        Me.SumofAnnualTarget1.CanGrow = False
+        Me.SumofAnnualTarget1.DataField = "AnnualTarget"
+        Me.SumofAnnualTarget1.Height = 0.15!
+        Me.SumofAnnualTarget1.Left = 3.875!
+        Me.SumofAnnualTarget1.Name = "SumofAnnualTarget1"
+        Me.SumofAnnualTarget1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.SumofAnnualTarget1.SummaryGroup = "Section1"
+        Me.SumofAnnualTarget1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+        Me.SumofAnnualTarget1.Text = "Sum ({tblTargets.AnnualTarget})"
+        Me.SumofAnnualTarget1.Top = 0.08333334!
+        Me.SumofAnnualTarget1.Width = 0.9375!
+        '
+        'SumofPeriodTarget1
+        '
+        Me.SumofPeriodTarget1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.[Double]
+        Me.SumofPeriodTarget1.CanGrow = False
+        Me.SumofPeriodTarget1.DataField = "PeriodTarget"
+        Me.SumofPeriodTarget1.Height = 0.15!
+        Me.SumofPeriodTarget1.Left = 4.854!
+        Me.SumofPeriodTarget1.Name = "SumofPeriodTarget1"
+        Me.SumofPeriodTarget1.OutputFormat = resources.GetString("SumofPeriodTarget1.OutputFormat")
+        Me.SumofPeriodTarget1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.SumofPeriodTarget1.SummaryGroup = "Section1"
+        Me.SumofPeriodTarget1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+        Me.SumofPeriodTarget1.Text = "Sum ({tblTargets.PeriodTarget})"
+        Me.SumofPeriodTarget1.Top = 0.08333334!
+        Me.SumofPeriodTarget1.Width = 0.9794998!
+        '
+        'SumofPeriodSales1
+        '
+        Me.SumofPeriodSales1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.[Double]
+        Me.SumofPeriodSales1.CanGrow = False
+        Me.SumofPeriodSales1.DataField = "PeriodSales"
+        Me.SumofPeriodSales1.Height = 0.15!
+        Me.SumofPeriodSales1.Left = 5.896!
+        Me.SumofPeriodSales1.Name = "SumofPeriodSales1"
+        Me.SumofPeriodSales1.OutputFormat = resources.GetString("SumofPeriodSales1.OutputFormat")
+        Me.SumofPeriodSales1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.SumofPeriodSales1.SummaryGroup = "Section1"
+        Me.SumofPeriodSales1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+        Me.SumofPeriodSales1.Text = "Sum ({tblTargets.PeriodSales})"
+        Me.SumofPeriodSales1.Top = 0.08333334!
+        Me.SumofPeriodSales1.Width = 0.9375!
+        '
+        'SumofVariance1
+        '
+        Me.SumofVariance1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.[Double]
+        Me.SumofVariance1.CanGrow = False
+        Me.SumofVariance1.DataField = "Variance"
+        Me.SumofVariance1.Height = 0.15!
+        Me.SumofVariance1.Left = 6.876!
+        Me.SumofVariance1.Name = "SumofVariance1"
+        Me.SumofVariance1.OutputFormat = resources.GetString("SumofVariance1.OutputFormat")
+        Me.SumofVariance1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
+            "space: nowrap; ddo-wrap-mode: nowrap"
+        Me.SumofVariance1.SummaryGroup = "Section1"
+        Me.SumofVariance1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+        Me.SumofVariance1.Text = "Sum ({tblTargets.Variance})"
+        Me.SumofVariance1.Top = 0.08333334!
+        Me.SumofVariance1.Width = 0.9794998!
+        '
+        'PageHeader2
+        '
+        Me.Section2.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.CoName1, Me.Text10, Me.Text11, Me.ReportInfo1, Me.Label1, Me.Label2, Me.Label3, Me.Label4, Me.Label5, Me.Label6})
+        Me.Section2.Height = 0.9687497!
+        Me.Section2.Name = "Section2"
+        '
+        'CoName1
+        '
+        Me.CoName1.CanGrow = False
+        Me.CoName1.DataField = "=param:CoName"
+        Me.CoName1.Height = 0.21875!
+        Me.CoName1.Left = 0.08333334!
+        Me.CoName1.Name = "CoName1"
+        Me.CoName1.Style = "background-color: White; color: Black; font-size: 14pt; font-weight: bold; text-a" & _
+            "lign: left"
+        Me.CoName1.Text = "'= rpt.mpCoName"
+        Me.CoName1.Top = 0.08333334!
+        Me.CoName1.Width = 7.771667!
+        '
+        'Text10
+        '
+        Me.Text10.DataField = "= ""Inventory Sales Targets "" + param:StartDate + "" to "" + param:FinishDate"
+        Me.Text10.Height = 0.1666667!
+        Me.Text10.HyperLink = Nothing
+        Me.Text10.Left = 0.08333334!
+        Me.Text10.Name = "Text10"
+        Me.Text10.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
+        Me.Text10.Text = "Inventory Sales Targets " & Global.Microsoft.VisualBasic.ChrW(10) & "{?StartDate}" & Global.Microsoft.VisualBasic.ChrW(10) & " to " & Global.Microsoft.VisualBasic.ChrW(10) & "{?FinishDate}"
+        Me.Text10.Top = 0.3333333!
+        Me.Text10.Width = 7.771667!
+        '
+        'Text11
+        '
+        Me.Text11.DataField = "= ""Target Period "" + param:BudgetStart + "" to"" + param:BudgetFinish"
+        Me.Text11.Height = 0.1666667!
+        Me.Text11.HyperLink = Nothing
+        Me.Text11.Left = 0.083!
+        Me.Text11.Name = "Text11"
+        Me.Text11.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
+        Me.Text11.Text = "Target Period " & Global.Microsoft.VisualBasic.ChrW(10) & "{?BudgetStart}" & Global.Microsoft.VisualBasic.ChrW(10) & " to " & Global.Microsoft.VisualBasic.ChrW(10) & "{?BudgetFinish}"
+        Me.Text11.Top = 0.5!
+        Me.Text11.Width = 7.772!
+        '
+        'ReportInfo1
+        '
+        Me.ReportInfo1.FormatString = "Page {PageNumber} of {PageCount}"
+        Me.ReportInfo1.Height = 0.2!
+        Me.ReportInfo1.Left = 0.08300018!
+        Me.ReportInfo1.Name = "ReportInfo1"
+        Me.ReportInfo1.Style = "font-size: 8.25pt; text-align: right; ddo-char-set: 0"
+        Me.ReportInfo1.Top = 0.102!
+        Me.ReportInfo1.Width = 7.772!
+        '
+        'Label1
+        '
+        Me.Label1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Label1.Height = 0.15!
+        Me.Label1.HyperLink = Nothing
+        Me.Label1.Left = 0.083!
+        Me.Label1.Name = "Label1"
+        Me.Label1.Style = "font-size: 8.25pt; ddo-char-set: 0"
+        Me.Label1.Text = "Number"
+        Me.Label1.Top = 0.781!
+        Me.Label1.Width = 1.302!
+        '
+        'Label2
+        '
+        Me.Label2.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Label2.Height = 0.15!
+        Me.Label2.HyperLink = Nothing
+        Me.Label2.Left = 1.457!
+        Me.Label2.Name = "Label2"
+        Me.Label2.Style = "font-size: 8.25pt; ddo-char-set: 0"
+        Me.Label2.Text = "Description"
+        Me.Label2.Top = 0.781!
+        Me.Label2.Width = 2.356!
+        '
+        'Label3
+        '
+        Me.Label3.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Label3.Height = 0.15!
+        Me.Label3.HyperLink = Nothing
+        Me.Label3.Left = 3.875!
+        Me.Label3.Name = "Label3"
+        Me.Label3.Style = "font-size: 8.25pt; text-align: right; ddo-char-set: 0"
+        Me.Label3.Text = "Annual Target"
+        Me.Label3.Top = 0.781!
+        Me.Label3.Width = 0.9375!
+        '
+        'Label4
+        '
+        Me.Label4.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Label4.Height = 0.15!
+        Me.Label4.HyperLink = Nothing
+        Me.Label4.Left = 4.854!
+        Me.Label4.Name = "Label4"
+        Me.Label4.Style = "font-size: 8pt; text-align: right; ddo-char-set: 1"
+        Me.Label4.Text = "Period Target"
+        Me.Label4.Top = 0.781!
+        Me.Label4.Width = 0.9794998!
+        '
+        'Label5
+        '
+        Me.Label5.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Label5.Height = 0.15!
+        Me.Label5.HyperLink = Nothing
+        Me.Label5.Left = 5.896!
+        Me.Label5.Name = "Label5"
+        Me.Label5.Style = "font-size: 8.25pt; text-align: right; ddo-char-set: 0"
+        Me.Label5.Text = "Period Sales"
+        Me.Label5.Top = 0.781!
+        Me.Label5.Width = 0.9375!
+        '
+        'Label6
+        '
+        Me.Label6.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+        Me.Label6.Height = 0.15!
+        Me.Label6.HyperLink = Nothing
+        Me.Label6.Left = 6.876!
+        Me.Label6.Name = "Label6"
+        Me.Label6.Style = "font-size: 8.25pt; text-align: right; ddo-char-set: 0"
+        Me.Label6.Text = "Variance"
+        Me.Label6.Top = 0.781!
+        Me.Label6.Width = 0.9794998!
+        '
+        'PageFooter
+        '
+        Me.Section5.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.Text14, Me.ReportInfo2})
+        Me.Section5.Height = 0.3125!
+        Me.Section5.Name = "Section5"
+        '
+        'Text14
+        '
+        Me.Text14.Height = 0.1534722!
+        Me.Text14.HyperLink = Nothing
+        Me.Text14.Left = 0.08299994!
+        Me.Text14.Name = "Text14"
+        Me.Text14.Style = "background-color: White; color: DimGray; font-size: 8pt; font-style: italic; text" & _
+            "-align: right"
+        Me.Text14.Text = "Powered by Contoso Systems® - ©2017 (www.contoso-systems.example)"
+        Me.Text14.Top = 0.08333334!
+        Me.Text14.Width = 7.772001!
+        '
+        'ReportInfo2
+        '
+        Me.ReportInfo2.FormatString = "Printed On : {RunDateTime:}"
+        Me.ReportInfo2.Height = 0.2!
+        Me.ReportInfo2.Left = 0.08299994!
+        Me.ReportInfo2.Name = "ReportInfo2"
+        Me.ReportInfo2.Style = "font-size: 8.25pt; ddo-char-set: 0"
+        Me.ReportInfo2.Top = 0.112!
+        Me.ReportInfo2.Width = 7.772!
+        '
+        'CoName
+        '
+        Me.CoName.DefaultValue = ""
+        Me.CoName.Key = "CoName"
+        Me.CoName.Prompt = Nothing
+        Me.CoName.PromptUser = False
+        Me.CoName.QueryCreated = False
+        Me.CoName.Tag = Nothing
+        Me.CoName.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'ReportPara
+        '
+        Me.ReportPara.DefaultValue = ""
+        Me.ReportPara.Key = "ReportPara"
+        Me.ReportPara.Prompt = Nothing
+        Me.ReportPara.PromptUser = False
+        Me.ReportPara.QueryCreated = False
+        Me.ReportPara.Tag = Nothing
+        Me.ReportPara.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'ReportFooter
+        '
+        Me.ReportFooter.DefaultValue = ""
+        Me.ReportFooter.Key = "ReportFooter"
+        Me.ReportFooter.Prompt = Nothing
+        Me.ReportFooter.PromptUser = False
+        Me.ReportFooter.QueryCreated = False
+        Me.ReportFooter.Tag = Nothing
+        Me.ReportFooter.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'DsInvTargets1
+        '
+        Me.DsInvTargets1.DataSetName = "dsInvTargets"
+        Me.DsInvTargets1.SchemaSerializationMode = System.Data.SchemaSerializationMode.IncludeSchema
+        '
+        'StartDate
+        '
+        Me.StartDate.DefaultValue = ""
+        Me.StartDate.Key = "StartDate"
+        Me.StartDate.Prompt = Nothing
+        Me.StartDate.PromptUser = False
+        Me.StartDate.QueryCreated = False
+        Me.StartDate.Tag = Nothing
+        Me.StartDate.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[Date]
+        '
+        'FinishDate
+        '
+        Me.FinishDate.DefaultValue = ""
+        Me.FinishDate.Key = "FinishDate"
+        Me.FinishDate.Prompt = Nothing
+        Me.FinishDate.PromptUser = False
+        Me.FinishDate.QueryCreated = False
+        Me.FinishDate.Tag = Nothing
+        Me.FinishDate.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[Date]
+        '
+        'BudgetStart
+        '
+        Me.BudgetStart.DefaultValue = ""
+        Me.BudgetStart.Key = "BudgetStart"
+        Me.BudgetStart.Prompt = Nothing
+        Me.BudgetStart.PromptUser = False
+        Me.BudgetStart.QueryCreated = False
+        Me.BudgetStart.Tag = Nothing
+        Me.BudgetStart.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'BudgetFinish
+        '
+        Me.BudgetFinish.DefaultValue = ""
+        Me.BudgetFinish.Key = "BudgetFinish"
+        Me.BudgetFinish.Prompt = Nothing
+        Me.BudgetFinish.PromptUser = False
+        Me.BudgetFinish.QueryCreated = False
+        Me.BudgetFinish.Tag = Nothing
+        Me.BudgetFinish.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+        '
+        'arInvTargets
+        '
+        Me.MasterReport = False
+        Me.DataMember = "tblTargets"
+        Me.DataSource = Me.DsInvTargets1
+        Me.PageSettings.DefaultPaperSize = False
+        Me.PageSettings.Margins.Bottom = 0.1666667!
+        Me.PageSettings.Margins.Left = 0.1666667!
+        Me.PageSettings.Margins.Right = 0.1666667!
+        Me.PageSettings.Margins.Top = 0.1666667!
+        Me.PageSettings.Orientation = GrapeCity.ActiveReports.Document.Section.PageOrientation.Portrait
+        Me.PageSettings.PaperHeight = 11.69291!
+        Me.PageSettings.PaperKind = System.Drawing.Printing.PaperKind.A4
+        Me.PageSettings.PaperWidth = 8.268056!
+        Me.Parameters.AddRange(New GrapeCity.ActiveReports.SectionReportModel.Parameter() {Me.CoName, Me.ReportPara, Me.ReportFooter, Me.StartDate, Me.FinishDate, Me.BudgetStart, Me.BudgetFinish})
+        Me.PrintWidth = 7.88325!
+        Me.Sections.Add(Me.Section1)
+        Me.Sections.Add(Me.Section2)
+        Me.Sections.Add(Me.Section3)
+        Me.Sections.Add(Me.Section5)
+        Me.Sections.Add(Me.Section4)
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-style: normal; text-decoration: none; font-weight: normal; font-s" &
+            "ize: 10pt; color: Black; text-align: left; vertical-align: top; ddo-char-set: 1", "Normal"))
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-size: 16pt; font-style: normal; font-weight: bold", "Heading1", "Normal"))
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Times New Roman; font-size: 14pt; font-style: italic; font-weight: bold", "Heading2", "Normal"))
+        Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-size: 13pt; font-style: normal; font-weight: bold", "Heading3", "Normal"))
+        CType(Me.Number1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Description1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.AnnualTarget1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PeriodTarget1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PeriodSales1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Variance1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SumofAnnualTarget1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SumofPeriodTarget1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SumofPeriodSales1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SumofVariance1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CoName1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Text10, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Text11, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ReportInfo1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Text14, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ReportInfo2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DsInvTargets1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+    Private WithEvents Section3 As GrapeCity.ActiveReports.SectionReportModel.Detail
+    Private WithEvents Number1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Description1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents AnnualTarget1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents PeriodTarget1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents PeriodSales1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Variance1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Section1 As GrapeCity.ActiveReports.SectionReportModel.ReportHeader
+    Private WithEvents Section4 As GrapeCity.ActiveReports.SectionReportModel.ReportFooter
+    Private WithEvents SumofAnnualTarget1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents SumofPeriodTarget1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents SumofPeriodSales1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents SumofVariance1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Section2 As GrapeCity.ActiveReports.SectionReportModel.PageHeader
+    Private WithEvents CoName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Text10 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Text11 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
+    Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents ReportPara As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents DsInvTargets1 As NorreLio.PalladiumEnterprise.dsInvTargets
+    Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents BudgetStart As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents BudgetFinish As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
+End Class
+End Namespace

@@ -1,0 +1,165 @@
+Imports System.ComponentModel
+
+Namespace NorreLio.PalladiumEnterprise
+Public Class crCustAgedCS
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Sub New()
+        MyBase.New
+    End Sub
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "crCustAgedCS.rpt"
+        End Get
+        Set
+            '''Do nothing
+        End Set
+    End Property
+    
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return true
+        End Get
+    	Set
+    		'''Do nothing
+    	End Set
+    End Property
+    
+    Public Overrides Property FullResourceName() As String
+    	Get
+    		return "NorreLio.PalladiumEnterprise.crCustAgedCS.rpt"
+    	End Get
+    	Set (ByVal value As String)
+    		'''Do nothing
+    	End Set
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Section1() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(0)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Section2() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(1)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property GroupHeaderSection3() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(2)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property GroupHeaderSection1() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(3)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property GroupHeaderSection2() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(4)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Section3() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(5)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property GroupFooterSection2() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(6)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property GroupFooterSection1() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(7)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property GroupFooterSection3() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(8)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Section4() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(9)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Section5() As CrystalDecisions.CrystalReports.Engine.Section
+        Get
+            Return Me.ReportDefinition.Sections(10)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_CoName() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(0)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_AsAt() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(1)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_Period5() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(2)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_Period2() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(3)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_Period3() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(4)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_Period4() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(5)
+        End Get
+    End Property
+
+    <Browsable(false),DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_Subtotal() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(6)
+        End Get
+    End Property
+
+End Class
+End Namespace

@@ -1,0 +1,129 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class dsGRVDoc
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class tblInvDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblInvRow)
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddtblInvRow(ByVal strPartNumber As String, ByVal strDesc As String, ByVal intType As Byte, ByVal strCategory As String, ByVal strAcctSet As String, ByVal intExpAcct As String, ByVal decCostOnPO As Decimal, ByVal bitUseLPPOnPO As Boolean, ByVal intReorderQty As Integer, ByVal strBuyUnit As String, ByVal strStockUnit As String, ByVal decBuyToStock As Decimal, ByVal bitAllowPriceChg As Boolean, ByVal dteDateLastSale As Date, ByVal dteLastPurchase As Date, ByVal decLastPPUnit As Decimal, ByVal dteLastUpdated As Date, ByVal bitUseBOM As Boolean, ByVal intBOMQty As Integer, ByVal strAddInfo As String, ByVal bitInactive As Boolean, ByVal decSumAvail As Decimal, ByVal decSumAlloc As Decimal, ByVal decSumOnHand As Decimal, ByVal decSumValue As Decimal, ByVal decSumOnOrder As Decimal, ByVal decSumOpenQty As Decimal, ByVal decSumOpenValue As Decimal, ByVal decSumValYearStart As Decimal, ByVal decSumQtyYearStart As Decimal, ByVal decSumAmtSoldYTD As Decimal, ByVal decSumAmtSoldLY As Decimal, ByVal decSumQtySoldYTD As Decimal, ByVal decSumQtySoldLY As Decimal, ByVal decSumCOGSYTD As Decimal, ByVal decSumCOGSLY As Decimal, ByVal intSumNumTransYTD As Long, ByVal intSumNumTransLY As Long, ByVal bitAutoBuild As Boolean, ByVal strField1 As String, ByVal strField2 As String, ByVal strField3 As String, ByVal strField4 As String, ByVal strField5 As String, ByVal strField6 As String, ByVal strBarCode As String, ByVal decStandardCost As Decimal, ByVal strBinLoc As String, ByVal bitItemNumConvUsed As Boolean, ByVal strSellUnit As String, ByVal strSellStockUnit As String, ByVal decSellFromStock As Decimal, ByVal strItemSegment1 As String, ByVal strItemSegment2 As String, ByVal strItemSegment3 As String, ByVal strItemSegment4 As String, ByVal strInvNumConv As String, ByVal bitInvSerialType As Boolean, ByVal strInvSerialType As String, ByVal decRepairCharge As Decimal, ByVal strBarCode2 As String, ByVal bitVoucherEnabled As Boolean, ByVal strVoucherCode As String, ByVal decDefSaleQty As Decimal, ByVal strExtendedDesc As String, ByVal bitInvExtDescOnSI As Boolean, ByVal bitInvExtDescOnSO As Boolean, ByVal bitInvExtDescOnSQ As Boolean, ByVal bitInvExtDescOnSFHQ As Boolean, ByVal bitInvExtDescOnCR As Boolean, ByVal bitInvExtDescOnPI As Boolean, ByVal bitInvExtDescOnPO As Boolean, ByVal bitInvExtDescOnPQ As Boolean, ByVal bitWebstoreItem As Boolean, ByVal decMass As Decimal, ByVal decVolumetricWeight As Decimal, ByVal strUnitOfMeasure As String, ByVal decW As Decimal, ByVal decH As Decimal, ByVal decD As Decimal, ByVal decCube As Decimal, ByVal decFactor As Decimal, ByVal decSumManuf As Decimal) As tblInvRow
+            Dim rowtblInvRow As tblInvRow = CType(Me.NewRow,tblInvRow)
+            Dim columnValuesArray() As Object = New Object() {strPartNumber, strDesc, intType, strCategory, strAcctSet, intExpAcct, decCostOnPO, bitUseLPPOnPO, intReorderQty, strBuyUnit, strStockUnit, decBuyToStock, bitAllowPriceChg, dteDateLastSale, dteLastPurchase, decLastPPUnit, dteLastUpdated, bitUseBOM, intBOMQty, strAddInfo, bitInactive, decSumAvail, decSumAlloc, decSumOnHand, decSumValue, decSumOnOrder, decSumOpenQty, decSumOpenValue, decSumValYearStart, decSumQtyYearStart, decSumAmtSoldYTD, decSumAmtSoldLY, decSumQtySoldYTD, decSumQtySoldLY, decSumCOGSYTD, decSumCOGSLY, intSumNumTransYTD, intSumNumTransLY, bitAutoBuild, strField1, strField2, strField3, strField4, strField5, strField6, strBarCode, decStandardCost, strBinLoc, bitItemNumConvUsed, strSellUnit, strSellStockUnit, decSellFromStock, strItemSegment1, strItemSegment2, strItemSegment3, strItemSegment4, strInvNumConv, bitInvSerialType, strInvSerialType, decRepairCharge, strBarCode2, bitVoucherEnabled, strVoucherCode, decDefSaleQty, strExtendedDesc, bitInvExtDescOnSI, bitInvExtDescOnSO, bitInvExtDescOnSQ, bitInvExtDescOnSFHQ, bitInvExtDescOnCR, bitInvExtDescOnPI, bitInvExtDescOnPO, bitInvExtDescOnPQ, bitWebstoreItem, decMass, decVolumetricWeight, strUnitOfMeasure, decW, decH, decD, decCube, decFactor, decSumManuf}
+            rowtblInvRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowtblInvRow)
+            Return rowtblInvRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function FindBystrPartNumber(ByVal strPartNumber As String) As tblInvRow
+            Return CType(Me.Rows.Find(New Object() {strPartNumber}),tblInvRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As tblInvDataTable = CType(MyBase.Clone,tblInvDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New tblInvDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnstrPartNumber = MyBase.Columns("strPartNumber")
+            Me.columnstrDesc = MyBase.Columns("strDesc")
+            Me.columnintType = MyBase.Columns("intType")
+            Me.columnstrCategory = MyBase.Columns("strCategory")
+            Me.columnstrAcctSet = MyBase.Columns("strAcctSet")
+            Me.columnintExpAcct = MyBase.Columns("intExpAcct")
+            Me.columndecCostOnPO = MyBase.Columns("decCostOnPO")
+            Me.columnbitUseLPPOnPO = MyBase.Columns("bitUseLPPOnPO")
+            Me.columnintReorderQty = MyBase.Columns("intReorderQty")
+            Me.columnstrBuyUnit = MyBase.Columns("strBuyUnit")
+            Me.columnstrStockUnit = MyBase.Columns("strStockUnit")
+            Me.columndecBuyToStock = MyBase.Columns("decBuyToStock")
+            Me.columnbitAllowPriceChg = MyBase.Columns("bitAllowPriceChg")
+            Me.columndteDateLastSale = MyBase.Columns("dteDateLastSale")
+            Me.columndteLastPurchase = MyBase.Columns("dteLastPurchase")
+            Me.columndecLastPPUnit = MyBase.Columns("decLastPPUnit")
+            Me.columndteLastUpdated = MyBase.Columns("dteLastUpdated")
+            Me.columnbitUseBOM = MyBase.Columns("bitUseBOM")
+            Me.columnintBOMQty = MyBase.Columns("intBOMQty")
+            Me.columnstrAddInfo = MyBase.Columns("strAddInfo")
+            Me.columnbitInactive = MyBase.Columns("bitInactive")
+            Me.columndecSumAvail = MyBase.Columns("decSumAvail")
+            Me.columndecSumAlloc = MyBase.Columns("decSumAlloc")
+            Me.columndecSumOnHand = MyBase.Columns("decSumOnHand")
+            Me.columndecSumValue = MyBase.Columns("decSumValue")
+            Me.columndecSumOnOrder = MyBase.Columns("decSumOnOrder")
+            Me.columndecSumOpenQty = MyBase.Columns("decSumOpenQty")
+            Me.columndecSumOpenValue = MyBase.Columns("decSumOpenValue")
+            Me.columndecSumValYearStart = MyBase.Columns("decSumValYearStart")
+            Me.columndecSumQtyYearStart = MyBase.Columns("decSumQtyYearStart")
+            Me.columndecSumAmtSoldYTD = MyBase.Columns("decSumAmtSoldYTD")
+            Me.columndecSumAmtSoldLY = MyBase.Columns("decSumAmtSoldLY")
+            Me.columndecSumQtySoldYTD = MyBase.Columns("decSumQtySoldYTD")
+            Me.columndecSumQtySoldLY = MyBase.Columns("decSumQtySoldLY")
+            Me.columndecSumCOGSYTD = MyBase.Columns("decSumCOGSYTD")
+            Me.columndecSumCOGSLY = MyBase.Columns("decSumCOGSLY")
+            Me.columnintSumNumTransYTD = MyBase.Columns("intSumNumTransYTD")
+            Me.columnintSumNumTransLY = MyBase.Columns("intSumNumTransLY")
+            Me.columnbitAutoBuild = MyBase.Columns("bitAutoBuild")
+            Me.columnstrField1 = MyBase.Columns("strField1")
+            Me.columnstrField2 = MyBase.Columns("strField2")
+            Me.columnstrField3 = MyBase.Columns("strField3")
+            Me.columnstrField4 = MyBase.Columns("strField4")
+            Me.columnstrField5 = MyBase.Columns("strField5")
+            Me.columnstrField6 = MyBase.Columns("strField6")
+            Me.columnstrBarCode = MyBase.Columns("strBarCode")
+            Me.columndecStandardCost = MyBase.Columns("decStandardCost")
+            Me.columnstrBinLoc = MyBase.Columns("strBinLoc")
+            Me.columnbitItemNumConvUsed = MyBase.Columns("bitItemNumConvUsed")
+            Me.columnstrSellUnit = MyBase.Columns("strSellUnit")
+            Me.columnstrSellStockUnit = MyBase.Columns("strSellStockUnit")
+            Me.columndecSellFromStock = MyBase.Columns("decSellFromStock")
+            Me.columnstrItemSegment1 = MyBase.Columns("strItemSegment1")
+            Me.columnstrItemSegment2 = MyBase.Columns("strItemSegment2")
+            Me.columnstrItemSegment3 = MyBase.Columns("strItemSegment3")
+            Me.columnstrItemSegment4 = MyBase.Columns("strItemSegment4")
+            Me.columnstrInvNumConv = MyBase.Columns("strInvNumConv")
+            Me.columnbitInvSerialType = MyBase.Columns("bitInvSerialType")
+            Me.columnstrInvSerialType = MyBase.Columns("strInvSerialType")
+            Me.columndecRepairCharge = MyBase.Columns("decRepairCharge")
+            Me.columnstrBarCode2 = MyBase.Columns("strBarCode2")
+            Me.columnbitVoucherEnabled = MyBase.Columns("bitVoucherEnabled")
+            Me.columnstrVoucherCode = MyBase.Columns("strVoucherCode")
+            Me.columndecDefSaleQty = MyBase.Columns("decDefSaleQty")
+            Me.columnstrExtendedDesc = MyBase.Columns("strExtendedDesc")
+            Me.columnbitInvExtDescOnSI = MyBase.Columns("bitInvExtDescOnSI")
+            Me.columnbitInvExtDescOnSO = MyBase.Columns("bitInvExtDescOnSO")
+            Me.columnbitInvExtDescOnSQ = MyBase.Columns("bitInvExtDescOnSQ")
+            Me.columnbitInvExtDescOnSFHQ = MyBase.Columns("bitInvExtDescOnSFHQ")
+            Me.columnbitInvExtDescOnCR = MyBase.Columns("bitInvExtDescOnCR")
+            Me.columnbitInvExtDescOnPI = MyBase.Columns("bitInvExtDescOnPI")
+            Me.columnbitInvExtDescOnPO = MyBase.Columns("bitInvExtDescOnPO")
+            Me.columnbitInvExtDescOnPQ = MyBase.Columns("bitInvExtDescOnPQ")
+            Me.columnbitWebstoreItem = MyBase.Columns("bitWebstoreItem")
+            Me.columndecMass = MyBase.Columns("decMass")
+            Me.columndecVolumetricWeight = MyBase.Columns("decVolumetricWeight")
+            Me.columnstrUnitOfMeasure = MyBase.Columns("strUnitOfMeasure")
+            Me.columndecW = MyBase.Columns("decW")
+            Me.columndecH = MyBase.Columns("decH")
+            Me.columndecD = MyBase.Columns("decD")
+            Me.columndecCube = MyBase.Columns("decCube")
+            Me.columndecFactor = MyBase.Columns("decFactor")
+            Me.columndecSumManuf = MyBase.Columns("decSumManuf")
+        End Sub
+        
+    End Class
+    
+End Class
+End Namespace

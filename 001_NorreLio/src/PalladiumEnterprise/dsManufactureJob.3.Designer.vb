@@ -1,0 +1,464 @@
+Option Strict Off
+Option Explicit On
+
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class dsManufactureJob
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class tblManJobCompLabDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblManJobCompLabRow)
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManJobCompLabRowChanging As tblManJobCompLabRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManJobCompLabRowChanged As tblManJobCompLabRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManJobCompLabRowDeleting As tblManJobCompLabRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManJobCompLabRowDeleted As tblManJobCompLabRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Sub AddtblManJobCompLabRow(ByVal row As tblManJobCompLabRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddtblManJobCompLabRow(ByVal strJBDocID As String, ByVal strWCCode As String, ByVal intLineNo As Integer, ByVal strLabCode As String, ByVal strDesc As String, ByVal decVariableHours As Decimal, ByVal decManVariableHours As Decimal, ByVal decVariableRate As Decimal, ByVal decSetupHours As Decimal, ByVal decSetupRate As Decimal, ByVal decBreakdownHours As Decimal, ByVal decBreakdownRate As Decimal, ByVal decManAmount As Decimal, ByVal decPostedVariableHours As Decimal, ByVal decPostedSetupHours As Decimal, ByVal decPostedBreakdownHours As Decimal, ByVal decPostedAmount As Decimal, ByVal strBOMNumber As String) As tblManJobCompLabRow
+            Dim rowtblManJobCompLabRow As tblManJobCompLabRow = CType(Me.NewRow,tblManJobCompLabRow)
+            Dim columnValuesArray() As Object = New Object() {strJBDocID, strWCCode, intLineNo, strLabCode, strDesc, decVariableHours, decManVariableHours, decVariableRate, decSetupHours, decSetupRate, decBreakdownHours, decBreakdownRate, decManAmount, decPostedVariableHours, decPostedSetupHours, decPostedBreakdownHours, decPostedAmount, strBOMNumber}
+            rowtblManJobCompLabRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowtblManJobCompLabRow)
+            Return rowtblManJobCompLabRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As tblManJobCompLabDataTable = CType(MyBase.Clone,tblManJobCompLabDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New tblManJobCompLabDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnstrJBDocID = MyBase.Columns("strJBDocID")
+            Me.columnstrWCCode = MyBase.Columns("strWCCode")
+            Me.columnintLineNo = MyBase.Columns("intLineNo")
+            Me.columnstrLabCode = MyBase.Columns("strLabCode")
+            Me.columnstrDesc = MyBase.Columns("strDesc")
+            Me.columndecVariableHours = MyBase.Columns("decVariableHours")
+            Me.columndecManVariableHours = MyBase.Columns("decManVariableHours")
+            Me.columndecVariableRate = MyBase.Columns("decVariableRate")
+            Me.columndecSetupHours = MyBase.Columns("decSetupHours")
+            Me.columndecSetupRate = MyBase.Columns("decSetupRate")
+            Me.columndecBreakdownHours = MyBase.Columns("decBreakdownHours")
+            Me.columndecBreakdownRate = MyBase.Columns("decBreakdownRate")
+            Me.columndecManAmount = MyBase.Columns("decManAmount")
+            Me.columndecPostedVariableHours = MyBase.Columns("decPostedVariableHours")
+            Me.columndecPostedSetupHours = MyBase.Columns("decPostedSetupHours")
+            Me.columndecPostedBreakdownHours = MyBase.Columns("decPostedBreakdownHours")
+            Me.columndecPostedAmount = MyBase.Columns("decPostedAmount")
+            Me.columnstrBOMNumber = MyBase.Columns("strBOMNumber")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnstrJBDocID = New Global.System.Data.DataColumn("strJBDocID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrJBDocID)
+            Me.columnstrWCCode = New Global.System.Data.DataColumn("strWCCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrWCCode)
+            Me.columnintLineNo = New Global.System.Data.DataColumn("intLineNo", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintLineNo)
+            Me.columnstrLabCode = New Global.System.Data.DataColumn("strLabCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrLabCode)
+            Me.columnstrDesc = New Global.System.Data.DataColumn("strDesc", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrDesc)
+            Me.columndecVariableHours = New Global.System.Data.DataColumn("decVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecVariableHours)
+            Me.columndecManVariableHours = New Global.System.Data.DataColumn("decManVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecManVariableHours)
+            Me.columndecVariableRate = New Global.System.Data.DataColumn("decVariableRate", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecVariableRate)
+            Me.columndecSetupHours = New Global.System.Data.DataColumn("decSetupHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSetupHours)
+            Me.columndecSetupRate = New Global.System.Data.DataColumn("decSetupRate", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSetupRate)
+            Me.columndecBreakdownHours = New Global.System.Data.DataColumn("decBreakdownHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBreakdownHours)
+            Me.columndecBreakdownRate = New Global.System.Data.DataColumn("decBreakdownRate", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBreakdownRate)
+            Me.columndecManAmount = New Global.System.Data.DataColumn("decManAmount", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecManAmount)
+            Me.columndecPostedVariableHours = New Global.System.Data.DataColumn("decPostedVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedVariableHours)
+            Me.columndecPostedSetupHours = New Global.System.Data.DataColumn("decPostedSetupHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedSetupHours)
+            Me.columndecPostedBreakdownHours = New Global.System.Data.DataColumn("decPostedBreakdownHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedBreakdownHours)
+            Me.columndecPostedAmount = New Global.System.Data.DataColumn("decPostedAmount", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedAmount)
+            Me.columnstrBOMNumber = New Global.System.Data.DataColumn("strBOMNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBOMNumber)
+            Me.columnstrJBDocID.Caption = "lngManBOMID"
+            Me.columndecVariableRate.Caption = "decVariableHourly"
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function NewtblManJobCompLabRow() As tblManJobCompLabRow
+            Return CType(Me.NewRow,tblManJobCompLabRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New tblManJobCompLabRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(tblManJobCompLabRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.tblManJobCompLabRowChangedEvent) Is Nothing) Then
+                RaiseEvent tblManJobCompLabRowChanged(Me, New tblManJobCompLabRowChangeEvent(CType(e.Row,tblManJobCompLabRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.tblManJobCompLabRowChangingEvent) Is Nothing) Then
+                RaiseEvent tblManJobCompLabRowChanging(Me, New tblManJobCompLabRowChangeEvent(CType(e.Row,tblManJobCompLabRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.tblManJobCompLabRowDeletedEvent) Is Nothing) Then
+                RaiseEvent tblManJobCompLabRowDeleted(Me, New tblManJobCompLabRowChangeEvent(CType(e.Row,tblManJobCompLabRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.tblManJobCompLabRowDeletingEvent) Is Nothing) Then
+                RaiseEvent tblManJobCompLabRowDeleting(Me, New tblManJobCompLabRowChangeEvent(CType(e.Row,tblManJobCompLabRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovetblManJobCompLabRow(ByVal row As tblManJobCompLabRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As dsManufactureJob = New dsManufactureJob()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "tblManJobCompLabDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class tblManJobCompMachDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblManJobCompMachRow)
+        
+        Private columnstrJBDocID As Global.System.Data.DataColumn
+        
+        Private columnstrWCCode As Global.System.Data.DataColumn
+        
+        Private columnintLineNo As Global.System.Data.DataColumn
+        
+        Private columnstrMachCode As Global.System.Data.DataColumn
+        
+        Private columnstrDesc As Global.System.Data.DataColumn
+        
+        Private columndecVariableHours As Global.System.Data.DataColumn
+        
+        Private columndecManVariableHours As Global.System.Data.DataColumn
+        
+        Private columndecVariableRate As Global.System.Data.DataColumn
+        
+        Private columndecSetupHours As Global.System.Data.DataColumn
+        
+        Private columndecSetupRate As Global.System.Data.DataColumn
+        
+        Private columndecBreakdownHours As Global.System.Data.DataColumn
+        
+        Private columndecBreakdownRate As Global.System.Data.DataColumn
+        
+        Private columndecManAmount As Global.System.Data.DataColumn
+        
+        Private columndecPostedVariableHours As Global.System.Data.DataColumn
+        
+        Private columndecPostedSetupHours As Global.System.Data.DataColumn
+        
+        Private columndecPostedBreakdownHours As Global.System.Data.DataColumn
+        
+        Private columndecPostedAmount As Global.System.Data.DataColumn
+        
+        Private columnstrBOMNumber As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "tblManJobCompMach"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strJBDocIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrJBDocID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strWCCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrWCCode
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intLineNoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintLineNo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strMachCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrMachCode
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strDescColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrDesc
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decVariableHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecVariableHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decManVariableHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecManVariableHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decVariableRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecVariableRate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decSetupHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecSetupHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decSetupRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecSetupRate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decBreakdownHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecBreakdownHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decBreakdownRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecBreakdownRate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decManAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecManAmount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostedVariableHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostedVariableHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostedSetupHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostedSetupHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostedBreakdownHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostedBreakdownHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostedAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostedAmount
+            End Get
+        End Property
+        
+    End Class
+    
+End Class
+End Namespace

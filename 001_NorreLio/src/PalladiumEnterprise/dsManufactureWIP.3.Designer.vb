@@ -1,0 +1,437 @@
+Option Strict Off
+Option Explicit On
+
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class dsManufactureWIP
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class tblManWIPCompMachDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblManWIPCompMachRow)
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompMachRowChanging As tblManWIPCompMachRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompMachRowChanged As tblManWIPCompMachRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompMachRowDeleting As tblManWIPCompMachRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompMachRowDeleted As tblManWIPCompMachRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostSetupHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostSetupHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostBreakdownHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostBreakdownHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decPostAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecPostAmount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property lngIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnlngID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strBOMNumberColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrBOMNumber
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintType
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decReturnVariableHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecReturnVariableHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decReturnSetupHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecReturnSetupHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property decReturnBreakdownHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columndecReturnBreakdownHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+         Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Default ReadOnly Property Item(ByVal index As Integer) As tblManWIPCompMachRow
+            Get
+                Return CType(Me.Rows(index),tblManWIPCompMachRow)
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Sub AddtblManWIPCompMachRow(ByVal row As tblManWIPCompMachRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddtblManWIPCompMachRow( _
+                    ByVal parenttblManWIPRowBytblManWIP_tblManWIPCompMach As tblManWIPRow,  _
+                    ByVal intLineNo As Integer,  _
+                    ByVal strMachCode As String,  _
+                    ByVal strDesc As String,  _
+                    ByVal decVariableHours As Decimal,  _
+                    ByVal decVariableRate As Decimal,  _
+                    ByVal decSetupHours As Decimal,  _
+                    ByVal decSetupRate As Decimal,  _
+                    ByVal decBreakdownHours As Decimal,  _
+                    ByVal decBreakdownRate As Decimal,  _
+                    ByVal decAmount As Decimal,  _
+                    ByVal decPostedVariableHours As Decimal,  _
+                    ByVal decPostedSetupHours As Decimal,  _
+                    ByVal decPostedBreakdownHours As Decimal,  _
+                    ByVal decPostedAmount As Decimal,  _
+                    ByVal decPostVariableHours As Decimal,  _
+                    ByVal decPostSetupHours As Decimal,  _
+                    ByVal decPostBreakdownHours As Decimal,  _
+                    ByVal decPostAmount As Decimal,  _
+                    ByVal lngID As Integer,  _
+                    ByVal strBOMNumber As String,  _
+                    ByVal intType As Integer,  _
+                    ByVal decReturnVariableHours As Decimal,  _
+                    ByVal decReturnSetupHours As Decimal,  _
+                    ByVal decReturnBreakdownHours As Decimal) As tblManWIPCompMachRow
+            Dim rowtblManWIPCompMachRow As tblManWIPCompMachRow = CType(Me.NewRow,tblManWIPCompMachRow)
+            Dim columnValuesArray() As Object = New Object() {Nothing, intLineNo, strMachCode, strDesc, decVariableHours, decVariableRate, decSetupHours, decSetupRate, decBreakdownHours, decBreakdownRate, decAmount, decPostedVariableHours, decPostedSetupHours, decPostedBreakdownHours, decPostedAmount, decPostVariableHours, decPostSetupHours, decPostBreakdownHours, decPostAmount, lngID, strBOMNumber, intType, decReturnVariableHours, decReturnSetupHours, decReturnBreakdownHours}
+            If (Not (parenttblManWIPRowBytblManWIP_tblManWIPCompMach) Is Nothing) Then
+                columnValuesArray(0) = parenttblManWIPRowBytblManWIP_tblManWIPCompMach(0)
+            End If
+            rowtblManWIPCompMachRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowtblManWIPCompMachRow)
+            Return rowtblManWIPCompMachRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As tblManWIPCompMachDataTable = CType(MyBase.Clone,tblManWIPCompMachDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New tblManWIPCompMachDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnstrWIPDocID = MyBase.Columns("strWIPDocID")
+            Me.columnintLineNo = MyBase.Columns("intLineNo")
+            Me.columnstrMachCode = MyBase.Columns("strMachCode")
+            Me.columnstrDesc = MyBase.Columns("strDesc")
+            Me.columndecVariableHours = MyBase.Columns("decVariableHours")
+            Me.columndecVariableRate = MyBase.Columns("decVariableRate")
+            Me.columndecSetupHours = MyBase.Columns("decSetupHours")
+            Me.columndecSetupRate = MyBase.Columns("decSetupRate")
+            Me.columndecBreakdownHours = MyBase.Columns("decBreakdownHours")
+            Me.columndecBreakdownRate = MyBase.Columns("decBreakdownRate")
+            Me.columndecAmount = MyBase.Columns("decAmount")
+            Me.columndecPostedVariableHours = MyBase.Columns("decPostedVariableHours")
+            Me.columndecPostedSetupHours = MyBase.Columns("decPostedSetupHours")
+            Me.columndecPostedBreakdownHours = MyBase.Columns("decPostedBreakdownHours")
+            Me.columndecPostedAmount = MyBase.Columns("decPostedAmount")
+            Me.columndecPostVariableHours = MyBase.Columns("decPostVariableHours")
+            Me.columndecPostSetupHours = MyBase.Columns("decPostSetupHours")
+            Me.columndecPostBreakdownHours = MyBase.Columns("decPostBreakdownHours")
+            Me.columndecPostAmount = MyBase.Columns("decPostAmount")
+            Me.columnlngID = MyBase.Columns("lngID")
+            Me.columnstrBOMNumber = MyBase.Columns("strBOMNumber")
+            Me.columnintType = MyBase.Columns("intType")
+            Me.columndecReturnVariableHours = MyBase.Columns("decReturnVariableHours")
+            Me.columndecReturnSetupHours = MyBase.Columns("decReturnSetupHours")
+            Me.columndecReturnBreakdownHours = MyBase.Columns("decReturnBreakdownHours")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnstrWIPDocID = New Global.System.Data.DataColumn("strWIPDocID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrWIPDocID)
+            Me.columnintLineNo = New Global.System.Data.DataColumn("intLineNo", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintLineNo)
+            Me.columnstrMachCode = New Global.System.Data.DataColumn("strMachCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrMachCode)
+            Me.columnstrDesc = New Global.System.Data.DataColumn("strDesc", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrDesc)
+            Me.columndecVariableHours = New Global.System.Data.DataColumn("decVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecVariableHours)
+            Me.columndecVariableRate = New Global.System.Data.DataColumn("decVariableRate", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecVariableRate)
+            Me.columndecSetupHours = New Global.System.Data.DataColumn("decSetupHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSetupHours)
+            Me.columndecSetupRate = New Global.System.Data.DataColumn("decSetupRate", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSetupRate)
+            Me.columndecBreakdownHours = New Global.System.Data.DataColumn("decBreakdownHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBreakdownHours)
+            Me.columndecBreakdownRate = New Global.System.Data.DataColumn("decBreakdownRate", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBreakdownRate)
+            Me.columndecAmount = New Global.System.Data.DataColumn("decAmount", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecAmount)
+            Me.columndecPostedVariableHours = New Global.System.Data.DataColumn("decPostedVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedVariableHours)
+            Me.columndecPostedSetupHours = New Global.System.Data.DataColumn("decPostedSetupHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedSetupHours)
+            Me.columndecPostedBreakdownHours = New Global.System.Data.DataColumn("decPostedBreakdownHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedBreakdownHours)
+            Me.columndecPostedAmount = New Global.System.Data.DataColumn("decPostedAmount", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostedAmount)
+            Me.columndecPostVariableHours = New Global.System.Data.DataColumn("decPostVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostVariableHours)
+            Me.columndecPostSetupHours = New Global.System.Data.DataColumn("decPostSetupHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostSetupHours)
+            Me.columndecPostBreakdownHours = New Global.System.Data.DataColumn("decPostBreakdownHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostBreakdownHours)
+            Me.columndecPostAmount = New Global.System.Data.DataColumn("decPostAmount", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecPostAmount)
+            Me.columnlngID = New Global.System.Data.DataColumn("lngID", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnlngID)
+            Me.columnstrBOMNumber = New Global.System.Data.DataColumn("strBOMNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBOMNumber)
+            Me.columnintType = New Global.System.Data.DataColumn("intType", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintType)
+            Me.columndecReturnVariableHours = New Global.System.Data.DataColumn("decReturnVariableHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecReturnVariableHours)
+            Me.columndecReturnSetupHours = New Global.System.Data.DataColumn("decReturnSetupHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecReturnSetupHours)
+            Me.columndecReturnBreakdownHours = New Global.System.Data.DataColumn("decReturnBreakdownHours", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecReturnBreakdownHours)
+            Me.columnstrMachCode.Caption = "strLabCode"
+            Me.columndecVariableRate.Caption = "decVariableHourly"
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function NewtblManWIPCompMachRow() As tblManWIPCompMachRow
+            Return CType(Me.NewRow,tblManWIPCompMachRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New tblManWIPCompMachRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(tblManWIPCompMachRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.tblManWIPCompMachRowChangedEvent) Is Nothing) Then
+                RaiseEvent tblManWIPCompMachRowChanged(Me, New tblManWIPCompMachRowChangeEvent(CType(e.Row,tblManWIPCompMachRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.tblManWIPCompMachRowChangingEvent) Is Nothing) Then
+                RaiseEvent tblManWIPCompMachRowChanging(Me, New tblManWIPCompMachRowChangeEvent(CType(e.Row,tblManWIPCompMachRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.tblManWIPCompMachRowDeletedEvent) Is Nothing) Then
+                RaiseEvent tblManWIPCompMachRowDeleted(Me, New tblManWIPCompMachRowChangeEvent(CType(e.Row,tblManWIPCompMachRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.tblManWIPCompMachRowDeletingEvent) Is Nothing) Then
+                RaiseEvent tblManWIPCompMachRowDeleting(Me, New tblManWIPCompMachRowChangeEvent(CType(e.Row,tblManWIPCompMachRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovetblManWIPCompMachRow(ByVal row As tblManWIPCompMachRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As dsManufactureWIP = New dsManufactureWIP()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "tblManWIPCompMachDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class tblManWIPCompOverheadDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblManWIPCompOverheadRow)
+        
+        Private columnstrWIPDocID As Global.System.Data.DataColumn
+        
+        Private columnintLineNo As Global.System.Data.DataColumn
+        
+        Private columnintGLNumber As Global.System.Data.DataColumn
+        
+        Private columnstrAccDesc As Global.System.Data.DataColumn
+        
+        Private columnintDept As Global.System.Data.DataColumn
+        
+        Private columnstrDeptDesc As Global.System.Data.DataColumn
+        
+        Private columnuidCenterID As Global.System.Data.DataColumn
+        
+        Private columnstrCenter As Global.System.Data.DataColumn
+        
+        Private columndecAmount As Global.System.Data.DataColumn
+        
+        Private columndecPostedAmount As Global.System.Data.DataColumn
+        
+        Private columndecPostAmount As Global.System.Data.DataColumn
+        
+        Private columnlngID As Global.System.Data.DataColumn
+        
+        Private columnstrBOMNumber As Global.System.Data.DataColumn
+        
+        Private columnintType As Global.System.Data.DataColumn
+        
+        Private columndecIssueAmount As Global.System.Data.DataColumn
+        
+        Private columndecReturnAmount As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "tblManWIPCompOverhead"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+    End Class
+    
+End Class
+End Namespace

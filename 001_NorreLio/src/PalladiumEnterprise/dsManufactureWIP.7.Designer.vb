@@ -1,0 +1,477 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class dsManufactureWIP
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class tblInvDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblInvRow)
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnstrPartNumber = New Global.System.Data.DataColumn("strPartNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrPartNumber)
+            Me.columnstrDesc = New Global.System.Data.DataColumn("strDesc", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrDesc)
+            Me.columnintType = New Global.System.Data.DataColumn("intType", GetType(Byte), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintType)
+            Me.columnstrCategory = New Global.System.Data.DataColumn("strCategory", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrCategory)
+            Me.columnstrAcctSet = New Global.System.Data.DataColumn("strAcctSet", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrAcctSet)
+            Me.columnintExpAcct = New Global.System.Data.DataColumn("intExpAcct", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintExpAcct)
+            Me.columndecCostOnPO = New Global.System.Data.DataColumn("decCostOnPO", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecCostOnPO)
+            Me.columnbitUseLPPOnPO = New Global.System.Data.DataColumn("bitUseLPPOnPO", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitUseLPPOnPO)
+            Me.columnintReorderQty = New Global.System.Data.DataColumn("intReorderQty", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintReorderQty)
+            Me.columnstrBuyUnit = New Global.System.Data.DataColumn("strBuyUnit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBuyUnit)
+            Me.columnstrStockUnit = New Global.System.Data.DataColumn("strStockUnit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrStockUnit)
+            Me.columndecBuyToStock = New Global.System.Data.DataColumn("decBuyToStock", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecBuyToStock)
+            Me.columnbitAllowPriceChg = New Global.System.Data.DataColumn("bitAllowPriceChg", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitAllowPriceChg)
+            Me.columndteDateLastSale = New Global.System.Data.DataColumn("dteDateLastSale", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteDateLastSale)
+            Me.columndteLastPurchase = New Global.System.Data.DataColumn("dteLastPurchase", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteLastPurchase)
+            Me.columndecLastPPUnit = New Global.System.Data.DataColumn("decLastPPUnit", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecLastPPUnit)
+            Me.columndteLastUpdated = New Global.System.Data.DataColumn("dteLastUpdated", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndteLastUpdated)
+            Me.columnbitUseBOM = New Global.System.Data.DataColumn("bitUseBOM", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitUseBOM)
+            Me.columnintBOMQty = New Global.System.Data.DataColumn("intBOMQty", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintBOMQty)
+            Me.columnstrAddInfo = New Global.System.Data.DataColumn("strAddInfo", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrAddInfo)
+            Me.columnbitInactive = New Global.System.Data.DataColumn("bitInactive", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInactive)
+            Me.columndecSumAvail = New Global.System.Data.DataColumn("decSumAvail", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumAvail)
+            Me.columndecSumAlloc = New Global.System.Data.DataColumn("decSumAlloc", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumAlloc)
+            Me.columndecSumOnHand = New Global.System.Data.DataColumn("decSumOnHand", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumOnHand)
+            Me.columndecSumValue = New Global.System.Data.DataColumn("decSumValue", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumValue)
+            Me.columndecSumOnOrder = New Global.System.Data.DataColumn("decSumOnOrder", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumOnOrder)
+            Me.columndecSumOpenQty = New Global.System.Data.DataColumn("decSumOpenQty", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumOpenQty)
+            Me.columndecSumOpenValue = New Global.System.Data.DataColumn("decSumOpenValue", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumOpenValue)
+            Me.columndecSumValYearStart = New Global.System.Data.DataColumn("decSumValYearStart", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumValYearStart)
+            Me.columndecSumQtyYearStart = New Global.System.Data.DataColumn("decSumQtyYearStart", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumQtyYearStart)
+            Me.columndecSumAmtSoldYTD = New Global.System.Data.DataColumn("decSumAmtSoldYTD", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumAmtSoldYTD)
+            Me.columndecSumAmtSoldLY = New Global.System.Data.DataColumn("decSumAmtSoldLY", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumAmtSoldLY)
+            Me.columndecSumQtySoldYTD = New Global.System.Data.DataColumn("decSumQtySoldYTD", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumQtySoldYTD)
+            Me.columndecSumQtySoldLY = New Global.System.Data.DataColumn("decSumQtySoldLY", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumQtySoldLY)
+            Me.columndecSumCOGSYTD = New Global.System.Data.DataColumn("decSumCOGSYTD", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumCOGSYTD)
+            Me.columndecSumCOGSLY = New Global.System.Data.DataColumn("decSumCOGSLY", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumCOGSLY)
+            Me.columnintSumNumTransYTD = New Global.System.Data.DataColumn("intSumNumTransYTD", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintSumNumTransYTD)
+            Me.columnintSumNumTransLY = New Global.System.Data.DataColumn("intSumNumTransLY", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnintSumNumTransLY)
+            Me.columnbitAutoBuild = New Global.System.Data.DataColumn("bitAutoBuild", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitAutoBuild)
+            Me.columnstrField1 = New Global.System.Data.DataColumn("strField1", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField1)
+            Me.columnstrField2 = New Global.System.Data.DataColumn("strField2", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField2)
+            Me.columnstrField3 = New Global.System.Data.DataColumn("strField3", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField3)
+            Me.columnstrField4 = New Global.System.Data.DataColumn("strField4", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField4)
+            Me.columnstrField5 = New Global.System.Data.DataColumn("strField5", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField5)
+            Me.columnstrField6 = New Global.System.Data.DataColumn("strField6", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrField6)
+            Me.columnstrBarCode = New Global.System.Data.DataColumn("strBarCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBarCode)
+            Me.columndecStandardCost = New Global.System.Data.DataColumn("decStandardCost", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecStandardCost)
+            Me.columnstrBinLoc = New Global.System.Data.DataColumn("strBinLoc", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBinLoc)
+            Me.columnbitItemNumConvUsed = New Global.System.Data.DataColumn("bitItemNumConvUsed", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitItemNumConvUsed)
+            Me.columnstrSellUnit = New Global.System.Data.DataColumn("strSellUnit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrSellUnit)
+            Me.columnstrSellStockUnit = New Global.System.Data.DataColumn("strSellStockUnit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrSellStockUnit)
+            Me.columndecSellFromStock = New Global.System.Data.DataColumn("decSellFromStock", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSellFromStock)
+            Me.columnstrItemSegment1 = New Global.System.Data.DataColumn("strItemSegment1", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrItemSegment1)
+            Me.columnstrItemSegment2 = New Global.System.Data.DataColumn("strItemSegment2", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrItemSegment2)
+            Me.columnstrItemSegment3 = New Global.System.Data.DataColumn("strItemSegment3", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrItemSegment3)
+            Me.columnstrItemSegment4 = New Global.System.Data.DataColumn("strItemSegment4", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrItemSegment4)
+            Me.columnstrInvNumConv = New Global.System.Data.DataColumn("strInvNumConv", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrInvNumConv)
+            Me.columnbitInvSerialType = New Global.System.Data.DataColumn("bitInvSerialType", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvSerialType)
+            Me.columnstrInvSerialType = New Global.System.Data.DataColumn("strInvSerialType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrInvSerialType)
+            Me.columndecRepairCharge = New Global.System.Data.DataColumn("decRepairCharge", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecRepairCharge)
+            Me.columnstrBarCode2 = New Global.System.Data.DataColumn("strBarCode2", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrBarCode2)
+            Me.columnbitVoucherEnabled = New Global.System.Data.DataColumn("bitVoucherEnabled", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitVoucherEnabled)
+            Me.columnstrVoucherCode = New Global.System.Data.DataColumn("strVoucherCode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrVoucherCode)
+            Me.columndecDefSaleQty = New Global.System.Data.DataColumn("decDefSaleQty", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecDefSaleQty)
+            Me.columnstrExtendedDesc = New Global.System.Data.DataColumn("strExtendedDesc", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnstrExtendedDesc)
+            Me.columnbitInvExtDescOnSI = New Global.System.Data.DataColumn("bitInvExtDescOnSI", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnSI)
+            Me.columnbitInvExtDescOnSO = New Global.System.Data.DataColumn("bitInvExtDescOnSO", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnSO)
+            Me.columnbitInvExtDescOnSQ = New Global.System.Data.DataColumn("bitInvExtDescOnSQ", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnSQ)
+            Me.columnbitInvExtDescOnSFHQ = New Global.System.Data.DataColumn("bitInvExtDescOnSFHQ", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnSFHQ)
+            Me.columnbitInvExtDescOnCR = New Global.System.Data.DataColumn("bitInvExtDescOnCR", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnCR)
+            Me.columnbitInvExtDescOnPI = New Global.System.Data.DataColumn("bitInvExtDescOnPI", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnPI)
+            Me.columnbitInvExtDescOnPO = New Global.System.Data.DataColumn("bitInvExtDescOnPO", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnPO)
+            Me.columnbitInvExtDescOnPQ = New Global.System.Data.DataColumn("bitInvExtDescOnPQ", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitInvExtDescOnPQ)
+            Me.columnbitWebstoreItem = New Global.System.Data.DataColumn("bitWebstoreItem", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnbitWebstoreItem)
+            Me.columndecSumManuf = New Global.System.Data.DataColumn("decSumManuf", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columndecSumManuf)
+            Me.columnstrPartNumber.AllowDBNull = false
+            Me.columnstrPartNumber.MaxLength = 50
+            Me.columnstrDesc.AllowDBNull = false
+            Me.columnstrDesc.MaxLength = 500
+            Me.columnintType.AllowDBNull = false
+            Me.columnstrCategory.MaxLength = 20
+            Me.columnintExpAcct.AllowDBNull = false
+            Me.columndecCostOnPO.AllowDBNull = false
+            Me.columnbitUseLPPOnPO.AllowDBNull = false
+            Me.columnintReorderQty.AllowDBNull = false
+            Me.columnstrBuyUnit.AllowDBNull = false
+            Me.columnstrBuyUnit.MaxLength = 15
+            Me.columnstrStockUnit.AllowDBNull = false
+            Me.columnstrStockUnit.MaxLength = 15
+            Me.columndecBuyToStock.AllowDBNull = false
+            Me.columnbitAllowPriceChg.AllowDBNull = false
+            Me.columndteDateLastSale.AllowDBNull = false
+            Me.columndteLastPurchase.AllowDBNull = false
+            Me.columndecLastPPUnit.AllowDBNull = false
+            Me.columndteLastUpdated.AllowDBNull = false
+            Me.columnbitUseBOM.AllowDBNull = false
+            Me.columnintBOMQty.AllowDBNull = false
+            Me.columnstrAddInfo.AllowDBNull = false
+            Me.columnbitInactive.AllowDBNull = false
+            Me.columndecSumAvail.AllowDBNull = false
+            Me.columndecSumAlloc.AllowDBNull = false
+            Me.columndecSumOnHand.AllowDBNull = false
+            Me.columndecSumValue.AllowDBNull = false
+            Me.columndecSumOnOrder.AllowDBNull = false
+            Me.columndecSumOpenQty.AllowDBNull = false
+            Me.columndecSumOpenValue.AllowDBNull = false
+            Me.columndecSumValYearStart.AllowDBNull = false
+            Me.columndecSumQtyYearStart.AllowDBNull = false
+            Me.columndecSumAmtSoldYTD.AllowDBNull = false
+            Me.columndecSumAmtSoldLY.AllowDBNull = false
+            Me.columndecSumQtySoldYTD.AllowDBNull = false
+            Me.columndecSumQtySoldLY.AllowDBNull = false
+            Me.columndecSumCOGSYTD.AllowDBNull = false
+            Me.columndecSumCOGSLY.AllowDBNull = false
+            Me.columnintSumNumTransYTD.AllowDBNull = false
+            Me.columnintSumNumTransLY.AllowDBNull = false
+            Me.columnbitAutoBuild.AllowDBNull = false
+            Me.columnstrField1.AllowDBNull = false
+            Me.columnstrField1.MaxLength = 100
+            Me.columnstrField2.AllowDBNull = false
+            Me.columnstrField2.MaxLength = 100
+            Me.columnstrField3.AllowDBNull = false
+            Me.columnstrField3.MaxLength = 100
+            Me.columnstrField4.AllowDBNull = false
+            Me.columnstrField4.MaxLength = 100
+            Me.columnstrField5.AllowDBNull = false
+            Me.columnstrField5.MaxLength = 100
+            Me.columnstrField6.AllowDBNull = false
+            Me.columnstrField6.MaxLength = 100
+            Me.columnstrBarCode.AllowDBNull = false
+            Me.columnstrBarCode.MaxLength = 300
+            Me.columndecStandardCost.AllowDBNull = false
+            Me.columnbitItemNumConvUsed.AllowDBNull = false
+            Me.columnstrSellUnit.AllowDBNull = false
+            Me.columnstrSellStockUnit.AllowDBNull = false
+            Me.columndecSellFromStock.AllowDBNull = false
+            Me.columnstrItemSegment1.AllowDBNull = false
+            Me.columnstrItemSegment2.AllowDBNull = false
+            Me.columnstrItemSegment3.AllowDBNull = false
+            Me.columnstrItemSegment4.AllowDBNull = false
+            Me.columnbitInvSerialType.AllowDBNull = false
+            Me.columndecRepairCharge.AllowDBNull = false
+            Me.columnstrBarCode2.AllowDBNull = false
+            Me.columnstrBarCode2.MaxLength = 300
+            Me.columnbitVoucherEnabled.AllowDBNull = false
+            Me.columnstrVoucherCode.MaxLength = 50
+            Me.columndecDefSaleQty.AllowDBNull = false
+            Me.columnstrExtendedDesc.AllowDBNull = false
+            Me.columnbitInvExtDescOnSI.AllowDBNull = false
+            Me.columnbitInvExtDescOnSO.AllowDBNull = false
+            Me.columnbitInvExtDescOnSQ.AllowDBNull = false
+            Me.columnbitInvExtDescOnSFHQ.AllowDBNull = false
+            Me.columnbitInvExtDescOnCR.AllowDBNull = false
+            Me.columnbitInvExtDescOnPI.AllowDBNull = false
+            Me.columnbitInvExtDescOnPO.AllowDBNull = false
+            Me.columnbitInvExtDescOnPQ.AllowDBNull = false
+            Me.columnbitWebstoreItem.AllowDBNull = false
+            Me.columndecSumManuf.AllowDBNull = false
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Function NewtblInvRow() As tblInvRow
+            Return CType(Me.NewRow,tblInvRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New tblInvRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(tblInvRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            RaiseEvent tblInvRowChanged(Me, New tblInvRowChangeEvent(CType(e.Row,tblInvRow), e.Action))
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            RaiseEvent tblInvRowChanging(Me, New tblInvRowChangeEvent(CType(e.Row,tblInvRow), e.Action))
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            RaiseEvent tblInvRowDeleted(Me, New tblInvRowChangeEvent(CType(e.Row,tblInvRow), e.Action))
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            RaiseEvent tblInvRowDeleting(Me, New tblInvRowChangeEvent(CType(e.Row,tblInvRow), e.Action))
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovetblInvRow(ByVal row As tblInvRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As dsManufactureWIP = New dsManufactureWIP()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "tblInvDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class tblManWIPCompInvSerialDataTable
+        Inherits Global.System.Data.TypedTableBase(Of tblManWIPCompInvSerialRow)
+        
+        Private columnstrWIPDocID As Global.System.Data.DataColumn
+        
+        Private columnlngWIPID As Global.System.Data.DataColumn
+        
+        Private columnintLineNo As Global.System.Data.DataColumn
+        
+        Private columnstrSerialNumber As Global.System.Data.DataColumn
+        
+        Private columndecQty As Global.System.Data.DataColumn
+        
+        Private columnstrUnit As Global.System.Data.DataColumn
+        
+        Private columnlngID As Global.System.Data.DataColumn
+        
+        Private columnbitExpiryDate As Global.System.Data.DataColumn
+        
+        Private columndteExpiryDate As Global.System.Data.DataColumn
+        
+        Private columnbitDimensionExist As Global.System.Data.DataColumn
+        
+        Private columnstrDimension As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "tblManWIPCompInvSerial"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strWIPDocIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrWIPDocID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property lngWIPIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnlngWIPID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property intLineNoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnintLineNo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property strSerialNumberColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnstrSerialNumber
+            End Get
+        End Property
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompInvSerialRowChanging As tblManWIPCompInvSerialRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompInvSerialRowChanged As tblManWIPCompInvSerialRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompInvSerialRowDeleting As tblManWIPCompInvSerialRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Event tblManWIPCompInvSerialRowDeleted As tblManWIPCompInvSerialRowChangeEventHandler
+        
+    End Class
+    
+End Class
+End Namespace

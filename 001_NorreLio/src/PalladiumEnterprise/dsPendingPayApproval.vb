@@ -1,0 +1,4 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class dsPendingPayApproval
+End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmAccountsLinked
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents OK_Button As Button
+    Friend WithEvents Cancel_Button As Button
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents cmdFindCEc As Button
+    Friend WithEvents txtDescCEc As TextBox
+    Friend WithEvents txtAcctCEc As TextBox
+    Friend WithEvents cmdFindREc As Button
+    Friend WithEvents txtDescREc As TextBox
+    Friend WithEvents txtAcctREc As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents cmdFindPurDiscc As Button
+    Friend WithEvents txtDescPurDiscc As TextBox
+    Friend WithEvents txtAcctPurDiscc As TextBox
+    Friend WithEvents cmdFindAPc As Button
+    Friend WithEvents txtDescAPc As TextBox
+    Friend WithEvents txtAcctAPc As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents cmdFindSalDiscc As Button
+    Friend WithEvents txtDescSalDiscc As TextBox
+    Friend WithEvents txtAcctSalDiscc As TextBox
+    Friend WithEvents cmdFindARc As Button
+    Friend WithEvents txtDescARc As TextBox
+    Friend WithEvents txtAcctARc As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents cmdFindAdjustc As Button
+    Friend WithEvents txtDescAdjustc As TextBox
+    Friend WithEvents txtAcctAdjustc As TextBox
+    Friend WithEvents cmdFindAssemblyc As Button
+    Friend WithEvents txtDescAssemblyc As TextBox
+    Friend WithEvents txtAcctAssemblyc As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents cmdFindDefBkc As Button
+    Friend WithEvents txtDescDefBkc As TextBox
+    Friend WithEvents txtAcctDefBkc As TextBox
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage4 As TabPage
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents tpgReceivables As TabPage
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents Label10 As Label
+    Friend WithEvents cmdFindPrePayc As Button
+    Friend WithEvents txtDescPrePayc As TextBox
+    Friend WithEvents txtAcctPrePayc As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents cmdFindDepositc As Button
+    Friend WithEvents txtDescDepositc As TextBox
+    Friend WithEvents txtAcctDepositc As TextBox
+    Friend WithEvents TabControl2 As TabControl
+    Friend WithEvents tpgCurrent As TabPage
+    Friend WithEvents tpgPrevious As TabPage
+    Friend WithEvents TabControl3 As Windows.Forms.TabControl
+    Friend WithEvents TabPage7 As Windows.Forms.TabPage
+    Friend WithEvents Label12 As Windows.Forms.Label
+    Friend WithEvents Label13 As Windows.Forms.Label
+    Friend WithEvents cmdFindDefBkl As Windows.Forms.Button
+    Friend WithEvents txtAcctREl As Windows.Forms.TextBox
+    Friend WithEvents txtDescDefBkl As Windows.Forms.TextBox
+    Friend WithEvents txtDescREl As Windows.Forms.TextBox
+End Class
+End Namespace

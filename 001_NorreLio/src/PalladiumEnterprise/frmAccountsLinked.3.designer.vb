@@ -1,0 +1,70 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmAccountsLinked
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtAcctDefBkl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindREl As System.Windows.Forms.Button
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtAcctCEl As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescCEl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindCEl As System.Windows.Forms.Button
+    Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindPrePayl As System.Windows.Forms.Button
+    Friend WithEvents txtDescPrePayl As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctPrePayl As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtAcctAPl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindPurDiscl As System.Windows.Forms.Button
+    Friend WithEvents txtDescAPl As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescPurDiscl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindAPl As System.Windows.Forms.Button
+    Friend WithEvents txtAcctPurDiscl As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage9 As System.Windows.Forms.TabPage
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindDepositl As System.Windows.Forms.Button
+    Friend WithEvents txtDescDepositl As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctDepositl As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtAcctARl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindSalDiscl As System.Windows.Forms.Button
+    Friend WithEvents txtDescARl As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescSalDiscl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindARl As System.Windows.Forms.Button
+    Friend WithEvents txtAcctSalDiscl As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtAcctAssemblyl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindAdjustl As System.Windows.Forms.Button
+    Friend WithEvents txtDescAssemblyl As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescAdjustl As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindAssemblyl As System.Windows.Forms.Button
+    Friend WithEvents txtAcctAdjustl As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindExchange As System.Windows.Forms.Button
+    Friend WithEvents txtDescExchange As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctExchange As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindExchangel As System.Windows.Forms.Button
+    Friend WithEvents txtDescExchangel As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctExchangel As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage11 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage12 As System.Windows.Forms.TabPage
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindGRVc As System.Windows.Forms.Button
+    Friend WithEvents txtDescGRVc As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctGRVc As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindGRVl As System.Windows.Forms.Button
+    Friend WithEvents txtDescGRVl As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctGRVl As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindAddCost As System.Windows.Forms.Button
+    Friend WithEvents txtDescAddCost As System.Windows.Forms.TextBox
+    Friend WithEvents txtAcctAddCost As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+End Class
+End Namespace

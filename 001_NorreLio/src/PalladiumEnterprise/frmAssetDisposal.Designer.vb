@@ -1,0 +1,113 @@
+Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmAssetDisposal
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmAssetDisposal))
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.stsCompany = New System.Windows.Forms.StatusStrip()
+        Me.tslStatus = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tslCoName = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ElementHost1 = New System.Windows.Forms.Integration.ElementHost()
+        Me.ucAssetDisposal = New NorreLio.PalladiumEnterprise.ucAssetDisposal()
+        Me.stsCompany.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList1.Images.SetKeyName(0, "Manufacturing.png")
+        Me.ImageList1.Images.SetKeyName(1, "Manufacturing Restricted.png")
+        '
+        'stsCompany
+        '
+        Me.stsCompany.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.stsCompany.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tslStatus, Me.tslCoName})
+        Me.stsCompany.Location = New System.Drawing.Point(0, 363)
+        Me.stsCompany.Name = "stsCompany"
+        Me.stsCompany.Size = New System.Drawing.Size(589, 22)
+        Me.stsCompany.TabIndex = 53
+        Me.stsCompany.Text = "StatusStrip1"
+        '
+        'tslStatus
+        '
+        Me.tslStatus.Name = "tslStatus"
+        Me.tslStatus.Size = New System.Drawing.Size(437, 17)
+        Me.tslStatus.Spring = True
+        Me.tslStatus.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'tslCoName
+        '
+        Me.tslCoName.ForeColor = System.Drawing.Color.FromArgb(CType(CType(21, Byte), Integer), CType(CType(66, Byte), Integer), CType(CType(139, Byte), Integer))
+        Me.tslCoName.Image = My.Resources.Resources.Bank_Branch
+        Me.tslCoName.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.tslCoName.Name = "tslCoName"
+        Me.tslCoName.Size = New System.Drawing.Size(137, 17)
+        Me.tslCoName.Text = "ToolStripStatusLabel1"
+        '
+        'ElementHost1
+        '
+        Me.ElementHost1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ElementHost1.Location = New System.Drawing.Point(0, 0)
+        Me.ElementHost1.Name = "ElementHost1"
+        Me.ElementHost1.Size = New System.Drawing.Size(589, 363)
+        Me.ElementHost1.TabIndex = 54
+        Me.ElementHost1.Text = "ElementHost1"
+        Me.ElementHost1.Child = Me.ucAssetDisposal
+        '
+        'frmAssetDisposal
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(589, 385)
+        Me.Controls.Add(Me.ElementHost1)
+        Me.Controls.Add(Me.stsCompany)
+        Me.Font = New System.Drawing.Font("Segoe UI", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MaximumSize = New System.Drawing.Size(605, 424)
+        Me.MinimizeBox = False
+        Me.MinimumSize = New System.Drawing.Size(605, 424)
+        Me.Name = "frmAssetDisposal"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Asset Disposal"
+        Me.stsCompany.ResumeLayout(False)
+        Me.stsCompany.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents stsCompany As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tslCoName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ElementHost1 As System.Windows.Forms.Integration.ElementHost
+    Friend ucAssetDisposal As NorreLio.PalladiumEnterprise.ucAssetDisposal
+End Class
+End Namespace

@@ -1,0 +1,72 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmBrowserInv
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblBOMBuildQty As System.Windows.Forms.Label
+    Friend WithEvents tpUpsellItems As System.Windows.Forms.TabPage
+    Friend WithEvents tpVendors As System.Windows.Forms.TabPage
+    Friend WithEvents fgUpsellItems As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents fgVendors As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents btnAvailableImages As ToolStripButton
+    Friend WithEvents tpNotes As TabPage
+    Friend WithEvents txtNotes As TextBox
+    Friend WithEvents fgNotes As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents tpPricelist As TabPage
+    Friend WithEvents fgPricelists As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents cboShowOrders As ComboBox
+    Friend WithEvents lblShowOrders As Label
+    Friend WithEvents tpFiles As TabPage
+    Friend WithEvents lvwFiles As ListView
+    Friend WithEvents colName As ColumnHeader
+    Friend WithEvents colModified As ColumnHeader
+    Friend WithEvents colType As ColumnHeader
+    Friend WithEvents clhSize As ColumnHeader
+    Friend WithEvents colUsername As ColumnHeader
+    Friend WithEvents colAttachOn As ColumnHeader
+    Friend WithEvents tbarFiles As ToolStrip
+    Friend WithEvents ToolStripLabel2 As ToolStripLabel
+    Friend WithEvents cboDocTypes As ToolStripComboBox
+    Friend WithEvents btnFEmail As ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents cmdCustLookup As Button
+    Friend WithEvents txtCustNumber As TextBox
+    Friend WithEvents pnlCustFilter As Panel
+    Friend WithEvents optCustAll As RadioButton
+    Friend WithEvents optCustSelected As RadioButton
+    Friend WithEvents gbxCustFilter As GroupBox
+    Friend WithEvents gbxVendFilter As GroupBox
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents optVendSelected As RadioButton
+    Friend WithEvents optVendAll As RadioButton
+    Friend WithEvents txtVendNumber As TextBox
+    Friend WithEvents cmdVendLookup As Button
+    Friend WithEvents tpLocations As TabPage
+    Friend WithEvents tpActivity As TabPage
+    Friend WithEvents fgActivity As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Label5 As Label
+    Friend WithEvents tpExtendedDesc As TabPage
+    Friend WithEvents lblDoubleClick As Label
+    Friend WithEvents tpTrends As TabPage
+    Friend WithEvents C1Chart1 As C1.Win.C1Chart.C1Chart
+    Friend WithEvents C1XLBook1 As C1.C1Excel.C1XLBook
+    Friend WithEvents tpManufacturing As TabPage
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txtManDesc As TextBox
+    Friend WithEvents dtpManRevDate As DateTimePicker
+    Friend WithEvents nudManQty As NumericUpDown
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents txtManLoc As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents tcBOM As TabControl
+    Friend WithEvents tpgInventory As TabPage
+    Friend WithEvents fgManInventory As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents tpgLabour As TabPage
+    Friend WithEvents fgManLabour As C1.Win.C1FlexGrid.C1FlexGrid
+End Class
+End Namespace

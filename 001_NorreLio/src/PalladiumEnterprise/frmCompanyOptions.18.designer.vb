@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox45 As System.Windows.Forms.GroupBox
+    Friend WithEvents optPOSAuthRCBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optPOSAuthRCBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optPOSAuthRCBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents chkDSValidateDailySales As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSender As System.Windows.Forms.TextBox
+    Friend WithEvents Label217 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox46 As System.Windows.Forms.GroupBox
+    Friend WithEvents optNoProvider As System.Windows.Forms.RadioButton
+    Friend WithEvents optPalladiumNew As System.Windows.Forms.RadioButton
+    Friend WithEvents optPalladiumOld As System.Windows.Forms.RadioButton
+    Friend WithEvents chkDSAutoPrintInv As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCenterRecPayJnl As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage15 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox51 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents optCBDisabled As System.Windows.Forms.RadioButton
+    Friend WithEvents optCBOnly As System.Windows.Forms.RadioButton
+    Friend WithEvents optCBBoth As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox52 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboDefUpdateBank As System.Windows.Forms.ComboBox
+    Friend WithEvents Label216 As System.Windows.Forms.Label
+    Friend WithEvents cboCurrencyDecimal As System.Windows.Forms.ComboBox
+    Friend WithEvents Label222 As System.Windows.Forms.Label
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage16 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox55 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox48 As System.Windows.Forms.GroupBox
+    Friend WithEvents optARCreateCNBoth As System.Windows.Forms.RadioButton
+    Friend WithEvents optARCreateCNIcon As System.Windows.Forms.RadioButton
+    Friend WithEvents optARCreateCNInv As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox44 As System.Windows.Forms.GroupBox
+    Friend WithEvents optARAuthRCBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optARAuthRCBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optARAuthRCBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox37 As System.Windows.Forms.GroupBox
+    Friend WithEvents optARDeptBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optARDeptBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optARDeptBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox38 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSPBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optSPBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optSPBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox32 As System.Windows.Forms.GroupBox
+    Friend WithEvents optCNBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optCNBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optCNBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents gbxCreditControl As System.Windows.Forms.GroupBox
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents nudAPR As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents nudCreditLimit As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents chkUseCredControl As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents optRefBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optRefBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optRefBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents optRefCkError As System.Windows.Forms.RadioButton
+    Friend WithEvents optRefCkWarning As System.Windows.Forms.RadioButton
+End Class
+End Namespace

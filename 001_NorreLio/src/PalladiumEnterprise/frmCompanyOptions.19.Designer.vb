@@ -1,0 +1,70 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents optRefCkDisabled As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents nudR3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudR2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudR1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TabPage17 As System.Windows.Forms.TabPage
+    Friend WithEvents gbCustomerCodeCon As System.Windows.Forms.GroupBox
+    Friend WithEvents nudRecCodeConSeg2CharCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label229 As System.Windows.Forms.Label
+    Friend WithEvents cboRecCodeConSeg2CharType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label230 As System.Windows.Forms.Label
+    Friend WithEvents Label231 As System.Windows.Forms.Label
+    Friend WithEvents nudRecCodeConSeg1CharCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label232 As System.Windows.Forms.Label
+    Friend WithEvents cboRecCodeConSeg1CharType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label233 As System.Windows.Forms.Label
+    Friend WithEvents Label234 As System.Windows.Forms.Label
+    Friend WithEvents optRecCodeConSystemGenerated As System.Windows.Forms.RadioButton
+    Friend WithEvents optRecCodeConManual As System.Windows.Forms.RadioButton
+    Friend WithEvents optRecCodeConFreeFormat As System.Windows.Forms.RadioButton
+    Friend WithEvents chkARAllowProcessTotal As System.Windows.Forms.CheckBox
+    Friend WithEvents chkARClearDocs As System.Windows.Forms.CheckBox
+    Friend WithEvents chkARAutoPrintInv As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBlockOrigInvReprint As System.Windows.Forms.CheckBox
+    Friend WithEvents chkInvokeSplitPayment As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAutoApplyCreditNotes As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCreditRequest As System.Windows.Forms.CheckBox
+    Friend WithEvents chkInvBlockSession As System.Windows.Forms.CheckBox
+    Friend WithEvents chkInvReceipts As System.Windows.Forms.CheckBox
+    Friend WithEvents nudRecReq As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents nudBulkRFQ As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label236 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox54 As System.Windows.Forms.GroupBox
+    Friend WithEvents nudProductionSchedule As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label237 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox56 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkWithholdingAR As System.Windows.Forms.CheckBox
+    Friend WithEvents chkWithholdingAP As System.Windows.Forms.CheckBox
+    Friend WithEvents imgStatus As System.Windows.Forms.ImageList
+    Friend WithEvents GroupBox58 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label239 As System.Windows.Forms.Label
+    Friend WithEvents nudReportTimeout As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label238 As System.Windows.Forms.Label
+    Friend WithEvents Label240 As System.Windows.Forms.Label
+    Friend WithEvents nudReportTimeoutVPN As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label241 As System.Windows.Forms.Label
+    Friend WithEvents chkCenterAllocPerc As System.Windows.Forms.CheckBox
+    Friend WithEvents tcOptionalDocLines As System.Windows.Forms.TabControl
+    Friend WithEvents tpDocLinesPayables As System.Windows.Forms.TabPage
+    Friend WithEvents tsDocLinesPayables As System.Windows.Forms.ToolStrip
+    Friend WithEvents pnlAROptFieldsMain As System.Windows.Forms.Panel
+    Friend WithEvents pnlAPOptFieldsHeader As System.Windows.Forms.Panel
+    Friend WithEvents gpxDocOptFieldEdit As System.Windows.Forms.GroupBox
+    Friend WithEvents gpxDocOptAPFieldType As System.Windows.Forms.GroupBox
+    Friend WithEvents optDocOptAPList As System.Windows.Forms.RadioButton
+    Friend WithEvents optDocOptAPDate As System.Windows.Forms.RadioButton
+    Friend WithEvents optDocOptAPFreeText As System.Windows.Forms.RadioButton
+    Friend WithEvents chkDocOptAPMandatory As System.Windows.Forms.CheckBox
+    Friend WithEvents lblMandatory As System.Windows.Forms.Label
+    Friend WithEvents cboDocOptAPField As System.Windows.Forms.ComboBox
+End Class
+End Namespace

@@ -1,0 +1,71 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents optDocOptARList As System.Windows.Forms.RadioButton
+    Friend WithEvents optDocOptARFreeText As System.Windows.Forms.RadioButton
+    Friend WithEvents chkDocOptARMandatory As System.Windows.Forms.CheckBox
+    Friend WithEvents lblMandatoryAR As System.Windows.Forms.Label
+    Friend WithEvents cboDocOptARField As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDocOptARHeading As System.Windows.Forms.TextBox
+    Friend WithEvents lblFieldNumberAR As System.Windows.Forms.Label
+    Friend WithEvents lblHeadingAR As System.Windows.Forms.Label
+    Friend WithEvents tsDocLinesReceivables As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnDocOptARNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDocOptAREdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnDocOptARDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDocOptARSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDocOptARCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblDocOptARListIndex As System.Windows.Forms.Label
+    Friend WithEvents lblDocOptAPListIndex As System.Windows.Forms.Label
+    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSPLineLevel As System.Windows.Forms.RadioButton
+    Friend WithEvents optSPDocLevel As System.Windows.Forms.RadioButton
+    Friend WithEvents tpgAirtime As System.Windows.Forms.TabPage
+    Friend WithEvents chkAirtimeDisable As System.Windows.Forms.CheckBox
+    Friend WithEvents gbxAirSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents txtAirKey As System.Windows.Forms.TextBox
+    Friend WithEvents lblAirKey As System.Windows.Forms.Label
+    Friend WithEvents txtAirPassword As System.Windows.Forms.TextBox
+    Friend WithEvents lblAirPassword As System.Windows.Forms.Label
+    Friend WithEvents txtAirUsername As System.Windows.Forms.TextBox
+    Friend WithEvents txtAirAccNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblAirUsername As System.Windows.Forms.Label
+    Friend WithEvents lblAirAccNo As System.Windows.Forms.Label
+    Friend WithEvents cboAirProviders As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAirProvider As System.Windows.Forms.Label
+    Friend WithEvents txtAirURL As System.Windows.Forms.TextBox
+    Friend WithEvents lblAirURL As System.Windows.Forms.Label
+    Friend WithEvents Label133 As System.Windows.Forms.Label
+    Friend WithEvents nudEmailSMTPPort As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkEmailSMTPEnableSSL As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox62 As System.Windows.Forms.GroupBox
+    Friend WithEvents optARDefDeptUser As System.Windows.Forms.RadioButton
+    Friend WithEvents optARDefDeptCust As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox61 As System.Windows.Forms.GroupBox
+    Friend WithEvents optARDefSPUser As System.Windows.Forms.RadioButton
+    Friend WithEvents optARDefSPCust As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox27 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label235 As System.Windows.Forms.Label
+    Friend WithEvents cboPricelist As System.Windows.Forms.ComboBox
+    Friend WithEvents chkFHQRequireApproval As System.Windows.Forms.CheckBox
+    Friend WithEvents nudQSPct As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label179 As System.Windows.Forms.Label
+    Friend WithEvents Label178 As System.Windows.Forms.Label
+    Friend WithEvents optQSMargin As System.Windows.Forms.RadioButton
+    Friend WithEvents optQSMarkup As System.Windows.Forms.RadioButton
+    Friend WithEvents Label135 As System.Windows.Forms.Label
+    Friend WithEvents chkVoucherAllowCrediting As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCenterPOS As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPOSUpsell As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPOSUDF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPOSCenters As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox64 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkFA12 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFA11 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFA10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFA9 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFA8 As System.Windows.Forms.CheckBox
+End Class
+End Namespace

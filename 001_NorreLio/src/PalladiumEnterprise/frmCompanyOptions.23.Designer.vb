@@ -1,0 +1,71 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label242 As System.Windows.Forms.Label
+    Friend WithEvents nudDeliveryAdvice As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudGRV As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents TabControl3 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage18 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox63 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPDefDeptUser As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPDefDeptVend As System.Windows.Forms.RadioButton
+    Friend WithEvents gbVendorCodeCon As System.Windows.Forms.GroupBox
+    Friend WithEvents optPayCodeConManual As System.Windows.Forms.RadioButton
+    Friend WithEvents nudPayCodeConSeg2CharCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label226 As System.Windows.Forms.Label
+    Friend WithEvents cboPayCodeConSeg2CharType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label227 As System.Windows.Forms.Label
+    Friend WithEvents Label228 As System.Windows.Forms.Label
+    Friend WithEvents nudPayCodeConSeg1CharCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label225 As System.Windows.Forms.Label
+    Friend WithEvents cboPayCodeConSeg1CharType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label224 As System.Windows.Forms.Label
+    Friend WithEvents Label223 As System.Windows.Forms.Label
+    Friend WithEvents optPayCodeConSystemGenerated As System.Windows.Forms.RadioButton
+    Friend WithEvents optPayCodeConFreeFormat As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox53 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPPmtRequiresApprovalY As System.Windows.Forms.RadioButton
+    Friend WithEvents Label220 As System.Windows.Forms.Label
+    Friend WithEvents Label221 As System.Windows.Forms.Label
+    Friend WithEvents optAPPmtRequiresApprovalN As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox49 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPCreateRTIcon As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPCreateRTBoth As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPCreateRTInv As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox43 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPAuthRCBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPAuthRCBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPAuthRCBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox41 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPRefBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPRefBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPRefBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox42 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPRefCkWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPRefCkError As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPRefCkDisabled As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox36 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPDeptBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPDeptBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPDeptBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox30 As System.Windows.Forms.GroupBox
+    Friend WithEvents optNormalProcessingYesP As System.Windows.Forms.RadioButton
+    Friend WithEvents Label189 As System.Windows.Forms.Label
+    Friend WithEvents Label187 As System.Windows.Forms.Label
+    Friend WithEvents optQuickProcessingNoP As System.Windows.Forms.RadioButton
+    Friend WithEvents optQuickProcessingYesP As System.Windows.Forms.RadioButton
+    Friend WithEvents Label186 As System.Windows.Forms.Label
+    Friend WithEvents Label185 As System.Windows.Forms.Label
+    Friend WithEvents Label184 As System.Windows.Forms.Label
+    Friend WithEvents optNormalProcessingNoP As System.Windows.Forms.RadioButton
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents nudP3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudP2 As System.Windows.Forms.NumericUpDown
+End Class
+End Namespace

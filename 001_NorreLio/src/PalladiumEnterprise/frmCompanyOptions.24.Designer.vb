@@ -1,0 +1,70 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents nudP1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TabPage19 As System.Windows.Forms.TabPage
+    Friend WithEvents chkWHAutoPrintInv As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents optWHBRDefZero As System.Windows.Forms.RadioButton
+    Friend WithEvents optWHBROpenQty As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox40 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPOverRecError As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPOverRecWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPOverRecAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox39 As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPPartDelWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPPartDelAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox71 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox70 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkARShowPricesDAPrint As System.Windows.Forms.CheckBox
+    Friend WithEvents chkARShowPricesDAProcess As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAutoInvokeDA As System.Windows.Forms.CheckBox
+    Friend WithEvents chkARDelAdvSO As System.Windows.Forms.CheckBox
+    Friend WithEvents optPOSMixedMode As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox72 As System.Windows.Forms.GroupBox
+    Friend WithEvents optPOSCNBlankBlock As System.Windows.Forms.RadioButton
+    Friend WithEvents optPOSCNBlankWarn As System.Windows.Forms.RadioButton
+    Friend WithEvents optPOSCNBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents Label244 As System.Windows.Forms.Label
+    Friend WithEvents chkPOSReturnRequiresInvoice As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPOSTouchscreen As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox74 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox75 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox77 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox78 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox79 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox80 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox81 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAddSignature As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage20 As System.Windows.Forms.TabPage
+    Friend WithEvents tabNamingConvention As System.Windows.Forms.TabPage
+    Friend WithEvents optAPPartDelError As System.Windows.Forms.RadioButton
+    Friend WithEvents TabPage21 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox86 As GroupBox
+    Friend WithEvents Label248 As Label
+    Friend WithEvents txtMFImportFolder As TextBox
+    Friend WithEvents cmdMFImportFolder As Button
+    Friend WithEvents chkMFActivateScale As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox85 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkMFOverUnder As System.Windows.Forms.CheckBox
+    Friend WithEvents fbdImportScale As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents GroupBox87 As System.Windows.Forms.GroupBox
+    Friend WithEvents nudMFWIP As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label249 As System.Windows.Forms.Label
+    Friend WithEvents nudMFJob As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label250 As System.Windows.Forms.Label
+    Friend WithEvents nudMFWorkOrder As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label251 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox88 As System.Windows.Forms.GroupBox
+    Friend WithEvents optManAuthRCBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optManAuthRCBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optManAuthRCBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox91 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAPToMDaP As System.Windows.Forms.CheckBox
+    Friend WithEvents nudInvWorkOrder As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label252 As System.Windows.Forms.Label
+    Friend WithEvents chkPOSAIBC As System.Windows.Forms.CheckBox
+    Friend WithEvents lblPricelist As System.Windows.Forms.Label
+End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboPosPricelist As System.Windows.Forms.ComboBox
+    Friend WithEvents chkUsePosPricelist As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox92 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkDelMethod6 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDelMethod5 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDelMethod4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDelMethod3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDelMethod2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDelMethod1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtDelMethod6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDelMethod1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label255 As System.Windows.Forms.Label
+    Friend WithEvents Label256 As System.Windows.Forms.Label
+    Friend WithEvents txtDelMethod5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label257 As System.Windows.Forms.Label
+    Friend WithEvents Label258 As System.Windows.Forms.Label
+    Friend WithEvents txtDelMethod2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDelMethod4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label259 As System.Windows.Forms.Label
+    Friend WithEvents Label260 As System.Windows.Forms.Label
+    Friend WithEvents txtDelMethod3 As System.Windows.Forms.TextBox
+    Friend WithEvents chkWHAutoIssuePT As System.Windows.Forms.CheckBox
+    Friend WithEvents chkWHAutoPrintPT As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox94 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox93 As System.Windows.Forms.GroupBox
+    Friend WithEvents optGLRPJDeptBlankError As System.Windows.Forms.RadioButton
+    Friend WithEvents optGLRPJDeptBlankWarning As System.Windows.Forms.RadioButton
+    Friend WithEvents optGLRPJDeptBlankAllow As System.Windows.Forms.RadioButton
+    Friend WithEvents chkCenterInvIssReq As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents numVendorLimit As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numDocLimit As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkPOApprovalVenLimit As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPOApprovals As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPOApprovalDocLimit As System.Windows.Forms.CheckBox
+    Friend WithEvents chkWHRecSerialLotNum As CheckBox
+    Friend WithEvents chkARIncludeOpenOrdersInCL As CheckBox
+    Friend WithEvents GroupBox95 As GroupBox
+    Friend WithEvents optManCloseJobSC As RadioButton
+    Friend WithEvents optManCloseJobAC As RadioButton
+    Friend WithEvents GroupBox96 As GroupBox
+    Friend WithEvents numWarnPurchaseOver As NumericUpDown
+    Friend WithEvents chkWarnPurchaseOver As CheckBox
+    Friend WithEvents chkPurchaseCostVariance As CheckBox
+    Friend WithEvents Label265 As Label
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage22 As TabPage
+    Friend WithEvents TabPage23 As TabPage
+    Friend WithEvents gbxWeightandDimension As GroupBox
+    Friend WithEvents chkActivateProcessingDocCL As CheckBox
+    Friend WithEvents nudFactorCL As NumericUpDown
+    Friend WithEvents Label266 As Label
+    Friend WithEvents GroupBox97 As GroupBox
+    Friend WithEvents optSOUnavailableError As RadioButton
+    Friend WithEvents optSOUnavailableWarning As RadioButton
+    Friend WithEvents optSOUnavailableAllow As RadioButton
+    Friend WithEvents GroupBox84 As GroupBox
+    Friend WithEvents Label245 As Label
+    Friend WithEvents cboDecimalQuantity As ComboBox
+    Friend WithEvents GroupBox83 As GroupBox
+    Friend WithEvents chkInvIntChanged As CheckBox
+    Friend WithEvents optPerpetual As RadioButton
+    Friend WithEvents optPeriodic As RadioButton
+End Class
+End Namespace

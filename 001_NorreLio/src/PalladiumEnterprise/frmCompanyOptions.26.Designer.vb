@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox47 As System.Windows.Forms.GroupBox
+    Friend WithEvents optStockActual As System.Windows.Forms.RadioButton
+    Friend WithEvents optStockVariance As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox19 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents optInvSortNumber As System.Windows.Forms.RadioButton
+    Friend WithEvents optInvSortDesc As System.Windows.Forms.RadioButton
+    Friend WithEvents gbxNegInv As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdNegStockItems As System.Windows.Forms.Button
+    Friend WithEvents optNegInvZero As System.Windows.Forms.RadioButton
+    Friend WithEvents optNegInvLastRecCost As System.Windows.Forms.RadioButton
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents chkNegInventory As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox76 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkItemNumConv As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAdjustWHTransferCost As System.Windows.Forms.CheckBox
+    Friend WithEvents chkLotOverUnder As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox59 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwExtDescOnPurchaseDocs As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox60 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwExtDescOnSalesDocs As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox23 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwImagesOnPurchaseDocuments As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox57 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwImagesOnDocuments As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox98 As System.Windows.Forms.GroupBox
+    Friend WithEvents rdbDepreicationDaily As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbDepreicationMonthly As System.Windows.Forms.RadioButton
+    Friend WithEvents Label267 As System.Windows.Forms.Label
+    Friend WithEvents txtUnitofMeasureCL As System.Windows.Forms.TextBox
+    Friend WithEvents lblUnitofMeasure As System.Windows.Forms.Label
+    Friend WithEvents GroupBox101 As GroupBox
+    Friend WithEvents GroupBox68 As System.Windows.Forms.GroupBox
+    Friend WithEvents nudAROverCreditLimitSO As NumericUpDown
+    Friend WithEvents Label270 As Label
+    Friend WithEvents chkAROverCreditConvertSQ As CheckBox
+    Friend WithEvents optAROverCreditBlock As RadioButton
+    Friend WithEvents optAROverCreditWarn As RadioButton
+    Friend WithEvents optAROverCreditAllow As RadioButton
+    Friend WithEvents GroupBox100 As GroupBox
+    Friend WithEvents nudAROverCreditLimitSI As NumericUpDown
+    Friend WithEvents Label269 As Label
+    Friend WithEvents optAROverCreditLimitBlock As RadioButton
+    Friend WithEvents optAROverCreditLimitWarn As RadioButton
+    Friend WithEvents optAROverCreditLimitAllow As RadioButton
+    Friend WithEvents gbARCustVAT As GroupBox
+    Friend WithEvents nudARMinValueForVAT As NumericUpDown
+    Friend WithEvents Label243 As Label
+    Friend WithEvents chkARRequestVAT As CheckBox
+    Friend WithEvents GroupBox31 As GroupBox
+    Friend WithEvents Label190 As Label
+    Friend WithEvents Label191 As Label
+    Friend WithEvents optQuickProcessingNo As RadioButton
+    Friend WithEvents optQuickProcessingYes As RadioButton
+    Friend WithEvents Label192 As Label
+    Friend WithEvents Label193 As Label
+    Friend WithEvents Label194 As Label
+    Friend WithEvents optNormalProcessingNo As RadioButton
+    Friend WithEvents optNormalProcessingYes As RadioButton
+End Class
+End Namespace

@@ -1,0 +1,75 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmCompanyOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label195 As System.Windows.Forms.Label
+    Friend WithEvents nudPayments As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label271 As System.Windows.Forms.Label
+    Friend WithEvents nudContractBilling As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label272 As System.Windows.Forms.Label
+    Friend WithEvents nudPurchaseReorder As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label273 As System.Windows.Forms.Label
+    Friend WithEvents TabPage24 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox73 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAPAutoPrintInv As System.Windows.Forms.CheckBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents chkAutoInvokeGRV As System.Windows.Forms.CheckBox
+    Friend WithEvents nudPayReq As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkInvPayments As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVendStockCodes As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAPClearDocs As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAPAllowProcessTotal As System.Windows.Forms.CheckBox
+    Friend WithEvents grpPRO As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPPOApprove As System.Windows.Forms.RadioButton
+    Friend WithEvents optAPPRApprove As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox89 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpERPSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents nudHoursFromLastSynch As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtERPPassword As System.Windows.Forms.TextBox
+    Friend WithEvents Label275 As System.Windows.Forms.Label
+    Friend WithEvents Label274 As System.Windows.Forms.Label
+    Friend WithEvents Label264 As System.Windows.Forms.Label
+    Friend WithEvents lblLastSyncTimeStamp As System.Windows.Forms.Label
+    Friend WithEvents txtERPAcconuntNo As System.Windows.Forms.TextBox
+    Friend WithEvents txtERPUrl As System.Windows.Forms.TextBox
+    Friend WithEvents Label276 As System.Windows.Forms.Label
+    Friend WithEvents Label277 As System.Windows.Forms.Label
+    Friend WithEvents Label278 As System.Windows.Forms.Label
+    Friend WithEvents cboERPSystem As System.Windows.Forms.ComboBox
+    Friend WithEvents Label279 As System.Windows.Forms.Label
+    Friend WithEvents grpERPAllow As System.Windows.Forms.GroupBox
+    Friend WithEvents chkERPPOS As System.Windows.Forms.CheckBox
+    Friend WithEvents chkERPAR As System.Windows.Forms.CheckBox
+    Friend WithEvents chkActivateERPIntegration As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCustStockCodes As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox99 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnGLAccountSegmentFormat As System.Windows.Forms.Button
+    Friend WithEvents mskAccountNumberFormat As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label268 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox102 As System.Windows.Forms.GroupBox
+    Friend WithEvents nudBM As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label280 As System.Windows.Forms.Label
+    Friend WithEvents nudBMImport As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label281 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox103 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboSSPMargMark As System.Windows.Forms.ComboBox
+    Friend WithEvents nudSSPPercent As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label283 As System.Windows.Forms.Label
+    Friend WithEvents Label284 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox105 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSSPFifty As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPZeroOne As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPOne As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPFive As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPWhole As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox104 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSSPNIC As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPNLC As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPLPP As System.Windows.Forms.RadioButton
+    Friend WithEvents optSSPVLC As System.Windows.Forms.RadioButton
+    Friend WithEvents chkAllowReceiptToSalesOrder As System.Windows.Forms.CheckBox
+    Friend WithEvents chkARDropShipments As System.Windows.Forms.CheckBox
+    Friend WithEvents grpAccuralProcessing As System.Windows.Forms.GroupBox
+    Friend WithEvents optAPVendorInvoiceAccrual As System.Windows.Forms.RadioButton
+End Class
+End Namespace

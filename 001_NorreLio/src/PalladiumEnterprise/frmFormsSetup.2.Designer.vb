@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmFormsSetup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboSTBBF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txtSTSLS As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindSTSLS As System.Windows.Forms.Button
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents chkSTSLS As System.Windows.Forms.CheckBox
+    Friend WithEvents cboSTSLS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents tpgRecInvoices As System.Windows.Forms.TabPage
+    Friend WithEvents tpgWarehouse As System.Windows.Forms.TabPage
+    Friend WithEvents tpgWHPrinters As System.Windows.Forms.TabPage
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents txtMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindMS As System.Windows.Forms.Button
+    Friend WithEvents cmdFindSH As System.Windows.Forms.Button
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindSP As System.Windows.Forms.Button
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtTK As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindTK As System.Windows.Forms.Button
+    Friend WithEvents txtSP As System.Windows.Forms.TextBox
+    Friend WithEvents txtSH As System.Windows.Forms.TextBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents txtMSLBL As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindMSLBL As System.Windows.Forms.Button
+    Friend WithEvents cmdFindSHLBL As System.Windows.Forms.Button
+    Friend WithEvents txtSHLBL As System.Windows.Forms.TextBox
+    Friend WithEvents tpgRecCollection As System.Windows.Forms.TabPage
+    Friend WithEvents txtCol2 As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindCol2 As System.Windows.Forms.Button
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents txtCol1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCol3 As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindCol1 As System.Windows.Forms.Button
+    Friend WithEvents cmdFindCol3 As System.Windows.Forms.Button
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents gbxColPrinters As System.Windows.Forms.GroupBox
+    Friend WithEvents chkCol2 As System.Windows.Forms.CheckBox
+    Friend WithEvents cboCol2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents chkCol3 As System.Windows.Forms.CheckBox
+    Friend WithEvents cboCol3 As System.Windows.Forms.ComboBox
+    Friend WithEvents chkCol1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cboCol1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents C1SpellChecker1 As C1.Win.C1SpellChecker.C1SpellChecker
+    Friend WithEvents tpgRecQS As System.Windows.Forms.TabPage
+    Friend WithEvents tpgInventory As System.Windows.Forms.TabPage
+    Friend WithEvents tpgInventoryPrinters As System.Windows.Forms.TabPage
+    Friend WithEvents txtInvPL As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindInvPL As System.Windows.Forms.Button
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents chkInvPL As System.Windows.Forms.CheckBox
+    Friend WithEvents cboInvPL As System.Windows.Forms.ComboBox
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents txtRMApproved As System.Windows.Forms.TextBox
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindRMApproved As System.Windows.Forms.Button
+    Friend WithEvents chkRMApproved As System.Windows.Forms.CheckBox
+End Class
+End Namespace

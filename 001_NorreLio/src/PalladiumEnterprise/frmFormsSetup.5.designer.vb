@@ -1,0 +1,71 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmFormsSetup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnSODocCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlRecDocsMsg As System.Windows.Forms.Panel
+    Friend WithEvents lblRecDocs As System.Windows.Forms.Label
+    Friend WithEvents pnlSODocsMsg As System.Windows.Forms.Panel
+    Friend WithEvents lblSODocs As System.Windows.Forms.Label
+    Friend WithEvents txtAir As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindAir As System.Windows.Forms.Button
+    Friend WithEvents chkAir As System.Windows.Forms.CheckBox
+    Friend WithEvents cboAir As System.Windows.Forms.ComboBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtDA As System.Windows.Forms.TextBox
+    Friend WithEvents lblDocDA As System.Windows.Forms.Label
+    Friend WithEvents cmdFindDA As System.Windows.Forms.Button
+    Friend WithEvents tpgDelAdvice As System.Windows.Forms.TabPage
+    Friend WithEvents txtRecMessageDA As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents chkDA As System.Windows.Forms.CheckBox
+    Friend WithEvents cboDA As System.Windows.Forms.ComboBox
+    Friend WithEvents lblPrinterDA As System.Windows.Forms.Label
+    Friend WithEvents txtGR As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindGR As System.Windows.Forms.Button
+    Friend WithEvents TabPage22 As System.Windows.Forms.TabPage
+    Friend WithEvents txtWHMessageGRV As System.Windows.Forms.TextBox
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents chkLBL As System.Windows.Forms.CheckBox
+    Friend WithEvents cboGR As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLBL As System.Windows.Forms.ComboBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents chkGR As System.Windows.Forms.CheckBox
+    Friend WithEvents tpgPOS As System.Windows.Forms.TabPage
+    Friend WithEvents tpgPOSPrinters As System.Windows.Forms.TabPage
+    Friend WithEvents txtPOS As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents cmdFindPOS As System.Windows.Forms.Button
+    Friend WithEvents chkPOS As System.Windows.Forms.CheckBox
+    Friend WithEvents cboPOS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents TabPage17 As System.Windows.Forms.TabPage
+    Friend WithEvents txtRecMessageOverdueInvoices As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents tpgManufacturing As System.Windows.Forms.TabPage
+    Friend WithEvents tpgManufacturingPrinters As System.Windows.Forms.TabPage
+    Friend WithEvents txtManWIP As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindManWIP As System.Windows.Forms.Button
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txtManJob As System.Windows.Forms.TextBox
+    Friend WithEvents cmdFindManJob As System.Windows.Forms.Button
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents chkManWIP As System.Windows.Forms.CheckBox
+    Friend WithEvents cboManWIP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents chkManJob As System.Windows.Forms.CheckBox
+    Friend WithEvents cboManJob As System.Windows.Forms.ComboBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents TabControl5 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage23 As System.Windows.Forms.TabPage
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents cboSP As System.Windows.Forms.ComboBox
+    Friend WithEvents chkMSLBL As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSP As System.Windows.Forms.CheckBox
+    Friend WithEvents cboMSLBL As System.Windows.Forms.ComboBox
+End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmInvItem
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkSerialTypes As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents infoProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents errorProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents nudRepairCharge As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents lblDescReq As System.Windows.Forms.Label
+    Friend WithEvents lblNumReq As System.Windows.Forms.Label
+    Friend WithEvents lblCategoryReq As System.Windows.Forms.Label
+    Friend WithEvents lblSNReq As System.Windows.Forms.Label
+    Friend WithEvents lblRequired As System.Windows.Forms.Label
+    Friend WithEvents lblInvNumConvName As System.Windows.Forms.Label
+    Friend WithEvents txtBarCode2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents btnBarcode2 As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lblBSUReq As System.Windows.Forms.Label
+    Friend WithEvents lblSUReq As System.Windows.Forms.Label
+    Friend WithEvents lblBUReq As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents cboDocTypes As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents colAttachOn As System.Windows.Forms.ColumnHeader
+    Friend WithEvents pnlFileEdit As System.Windows.Forms.Panel
+    Friend WithEvents gbxFileEdit As System.Windows.Forms.GroupBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txtFileName As System.Windows.Forms.TextBox
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents cboDocumentTypes As System.Windows.Forms.ComboBox
+    Friend WithEvents btnFEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFCancel As System.Windows.Forms.Button
+    Friend WithEvents btnFSave As System.Windows.Forms.Button
+    Friend WithEvents btnFEmail As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tpActivity As System.Windows.Forms.TabPage
+    Friend WithEvents fgActivity As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents dtpFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents dtpTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents gbxAirSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents chkAirVoucherLink As System.Windows.Forms.CheckBox
+    Friend WithEvents lblAirVoucherCodeRequired As System.Windows.Forms.Label
+    Friend WithEvents cmdAirVoucher As System.Windows.Forms.Button
+    Friend WithEvents txtAirVoucherCode As System.Windows.Forms.TextBox
+    Friend WithEvents nudDefSaleQty As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label133 As System.Windows.Forms.Label
+    Friend WithEvents tpgExtendedDesc As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox59 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwExtDescOnPurchaseDocs As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox60 As System.Windows.Forms.GroupBox
+    Friend WithEvents lvwExtDescOnSalesDocs As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkUseLLP As System.Windows.Forms.CheckBox
+    Friend WithEvents nudCostUsedPOs As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblCostUsed As System.Windows.Forms.Label
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txtRSTSync As System.Windows.Forms.TextBox
+End Class
+End Namespace

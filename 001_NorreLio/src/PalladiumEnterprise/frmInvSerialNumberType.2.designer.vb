@@ -1,0 +1,70 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmInvSerialNumberType
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents txtDesc As System.Windows.Forms.TextBox
+    Friend WithEvents txtType As System.Windows.Forms.TextBox
+    Friend WithEvents lblDesc As System.Windows.Forms.Label
+    Friend WithEvents lblType As System.Windows.Forms.Label
+    Friend WithEvents gbSerialType As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents nudMinimum As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents nudMaximum As System.Windows.Forms.NumericUpDown
+    Friend WithEvents gbPrint As System.Windows.Forms.GroupBox
+    Friend WithEvents optPrintNo As System.Windows.Forms.RadioButton
+    Friend WithEvents optPrintYes As System.Windows.Forms.RadioButton
+    Friend WithEvents gbMethod As System.Windows.Forms.GroupBox
+    Friend WithEvents lblReceiving As System.Windows.Forms.Label
+    Friend WithEvents optIssue As System.Windows.Forms.RadioButton
+    Friend WithEvents optReceiving As System.Windows.Forms.RadioButton
+    Friend WithEvents lblIssue As System.Windows.Forms.Label
+    Friend WithEvents gbAttribute As System.Windows.Forms.GroupBox
+    Friend WithEvents cboFormat As System.Windows.Forms.ComboBox
+    Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
+    Friend WithEvents gbType As GroupBox
+    Friend WithEvents optLot As RadioButton
+    Friend WithEvents optSerial As RadioButton
+    Friend WithEvents gbExpiryDate As GroupBox
+    Friend WithEvents optTrackYes As RadioButton
+    Friend WithEvents optTrackNo As RadioButton
+    Friend WithEvents RadioButton1 As RadioButton
+    Friend WithEvents gbLotExpired As GroupBox
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents optAuthTRBlock As RadioButton
+    Friend WithEvents optAuthTRWarn As RadioButton
+    Friend WithEvents optAuthTRAllow As RadioButton
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents optAuthASBlock As RadioButton
+    Friend WithEvents optAuthASWarn As RadioButton
+    Friend WithEvents optAuthASAllow As RadioButton
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents optAuthADBlock As RadioButton
+    Friend WithEvents optAuthADWarn As RadioButton
+    Friend WithEvents optAuthADAllow As RadioButton
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents optAuthCNBlock As RadioButton
+    Friend WithEvents optAuthCNWarn As RadioButton
+    Friend WithEvents optAuthCNAllow As RadioButton
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents optAuthSIBlock As RadioButton
+    Friend WithEvents optAuthSIWarn As RadioButton
+    Friend WithEvents optAuthSIAllow As RadioButton
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents optAuthDNBlock As RadioButton
+    Friend WithEvents optAuthDNWarn As RadioButton
+    Friend WithEvents optAuthDNAllow As RadioButton
+    Friend WithEvents Label6 As Label
+End Class
+End Namespace

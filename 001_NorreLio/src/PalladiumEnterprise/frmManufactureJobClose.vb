@@ -1,0 +1,176 @@
+Imports NorreLio.Palladium.Common
+
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class frmManufactureJobClose
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents tlp2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblEUC_VAR As System.Windows.Forms.Label
+    Friend WithEvents lblEUC_ACT As System.Windows.Forms.Label
+    Friend WithEvents lblEUC_THEO As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents lblTOT_VAR As System.Windows.Forms.Label
+    Friend WithEvents lblTOT_ACT As System.Windows.Forms.Label
+    Friend WithEvents lblTOT_THEO As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lblOVER_VAR As System.Windows.Forms.Label
+    Friend WithEvents lblMACH_VAR As System.Windows.Forms.Label
+    Friend WithEvents lblLAB_VAR As System.Windows.Forms.Label
+    Friend WithEvents lblMAT_VAR As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents lblMAT_THEO As System.Windows.Forms.Label
+    Friend WithEvents lblLAB_THEO As System.Windows.Forms.Label
+    Friend WithEvents lblOVER_THEO As System.Windows.Forms.Label
+    Friend WithEvents lblMACH_THEO As System.Windows.Forms.Label
+    Friend WithEvents lblOVER_ACT As System.Windows.Forms.Label
+    Friend WithEvents lblMACH_ACT As System.Windows.Forms.Label
+    Friend WithEvents lblLAB_ACT As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lblMAT_ACT As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents nudWIPTotal As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblWIPTotal As System.Windows.Forms.Label
+    Friend WithEvents nudManTotal As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblManTotal As System.Windows.Forms.Label
+    Friend WithEvents nudVarTotal As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblVarTotal As System.Windows.Forms.Label
+    Friend WithEvents btnImport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ofdXML As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents btnLabels As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSeperator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuManufacturing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProjects As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnProject As System.Windows.Forms.ToolStripButton
+
+    Dim lngJournalID As Long
+
+    Dim strTempGuid As String
+    Dim dtePickerStartDate As Date
+    Dim dtePickerEndDate As Date
+
+    Private Sub frmManufactureJobClose_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        Try
+            ' The files button is refreshed every time the form is activated, keyed on
+            ' strTempGuid.
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Catch ex As Exception
+            Global.Palladium.Controls.InteropHelper.LogError(ex)
+        End Try
+    End Sub
+    Private Sub frmManufactureJobClose_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Try
+            ' Asks before discarding only while Record is enabled and a job number is entered. The
+            ' default button is No, so pressing Enter keeps the form open.
+            If btnRecord.Enabled Then
+                If txtJobNumber.Text.Length > 0 Then
+                    If MessageBox.Show("Are you sure you want to discard this transaction?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
+                        e.Cancel = True
+                    End If
+                End If
+            End If
+        Catch
+        End Try
+    End Sub
+    Private Sub frmManufactureJobClose_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        LoadTheForm()
+        Dim intDPI As Integer
+        Using g As Graphics = Me.CreateGraphics
+            intDPI = CInt(g.DpiX)
+            Dim dpiY As Integer = CInt(g.DpiY)
+        End Using
+        ' Fonts are resized only for DPI strictly between 100 and 125. For example, 120 (125%
+        ' scaling) qualifies, but 96 and 144 do not.
+        If 100 < intDPI And 125 > intDPI Then
+            Dim list As New List(Of String)
+            Dim frs As New FontResize
+            FontResize.ChangeFontSize(Me, list)
+        End If
+    End Sub
+    Private Sub frmManufactureJobClose_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If scJobClose.Height >= 211 Then
+            ' Keeps the lower pane 211 pixels tall. The guard skips the change when the container
+            ' is shorter than 211, which would otherwise give a negative SplitterDistance.
+            scJobClose.SplitterDistance = scJobClose.Height - 211
+        End If
+    End Sub
+
+    Private Sub optPartClose_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optPartClose.CheckedChanged
+        If gbxClose.Enabled Then
+            Try
+                ' Runs only when Rows.Count is exactly 2. It reapplies the column 6 after-edit
+                ' logic to the last row when the close option changes.
+                If flxBOM.Rows.Count - 1 = 1 Then
+                    FlxAfterEditBOM(6, flxBOM.Rows.Count - 1, False)
+                End If
+
+            Catch
+
+            End Try
+        End If
+    End Sub
+    Private Sub mnuFileClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileClose.Click
+        Me.Close()
+    End Sub
+    Private Sub btnHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHome.Click, mnuNavHome.Click
+        clCommon.BackToHome(Me)
+    End Sub
+    Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click, mnuFileNew.Click
+        If Me.ClearForm(False) Then
+            Dim frmMJV As New frmManufactureJobPicker(frmManufactureJobPicker.ManufactureType.JobsToClose, dtePickerStartDate, dtePickerEndDate, False)
+            ' The picker's date range is kept even on cancel, so the next pick opens with the same
+            ' range.
+            If frmMJV.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                dtePickerStartDate = frmMJV.dtpStart.Value
+                dtePickerEndDate = frmMJV.dtpEnd.Value
+                Exit Sub
+            End If
+            dtePickerStartDate = frmMJV.dtpStart.Value
+            dtePickerEndDate = frmMJV.dtpEnd.Value
+            txtJobNumber.Text = frmMJV.strPickedDocNumber
+            Me.LoadJob(frmMJV.strPickedDocNumber)
+            ' This runs after LoadJob, so the files button uses whatever strTempGuid the load
+            ' left.
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        End If
+    End Sub
+    Private Sub mnuNavPreviousNumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrev.Click, mnuNavPreviousNumber.Click
+        Dim lngPreviousNumber As Long
+        Try
+            ' Opens the shared connection only if it is not already open, so a connection left
+            ' open elsewhere is reused rather than opened twice.
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cm As New SqlClient.SqlCommand("SELECT MAX(lngJourID) FROM tblManJobClose WHERE lngJourID < @SQJournalID", cn)
+            cm.Parameters.AddWithValue("@SQJournalID", lngJournalID)
+            ' When no closed job has a lower journal ID, MAX returns NULL and CLng of DBNull
+            ' throws. The Catch then shows "No further documents found", so that exception is the
+            ' normal end-of-list path.
+            lngPreviousNumber = CLng(cm.ExecuteScalar)
+            ' The earlier job is looked up before the form is cleared, so if none exists the
+            ' current job stays on screen. If ClearForm returns False, nothing is loaded.
+            If Not Me.ClearForm(False) Then Exit Sub
+            Me.LoadClosedJob(lngPreviousNumber)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Catch
+            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+
+        Finally
+            Try
+                ' The connection is closed whether or not the lookup succeeded. Any error from
+                ' closing is ignored so it cannot hide the message above.
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch : End Try
+        End Try
+    End Sub
+
+
+End Class
+End Namespace

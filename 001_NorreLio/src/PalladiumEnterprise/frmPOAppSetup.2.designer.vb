@@ -1,0 +1,74 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmPOAppSetup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btneditEmployee As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnDeleteEmployee As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents dataTreeApprovers As C1FlexDataTree
+    Friend WithEvents btnInactive As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tblPQNotification As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tabApproval As System.Windows.Forms.TabPage
+    Friend WithEvents tabApprovalDisapproval As System.Windows.Forms.TabPage
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtDefEmail As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtDefSMS As System.Windows.Forms.TextBox
+    Friend WithEvents txtDefSMSForAction As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtDefEmailForAction As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents tabApproversDOC As System.Windows.Forms.TabControl
+    Friend WithEvents tabPurchaseRequisitions As System.Windows.Forms.TabPage
+    Friend WithEvents tabMainPurchaseRequisitions As System.Windows.Forms.TabControl
+    Friend WithEvents tabInternalRequisitions As System.Windows.Forms.TabPage
+    Friend WithEvents tabCreditRequest As System.Windows.Forms.TabPage
+    Friend WithEvents tabGeneralLedgerJournals As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+    Friend WithEvents tabCRApprover As System.Windows.Forms.TabPage
+    Friend WithEvents tabCRNotification As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl3 As System.Windows.Forms.TabControl
+    Friend WithEvents tabGLApprover As System.Windows.Forms.TabPage
+    Friend WithEvents tabGLNotification As System.Windows.Forms.TabPage
+    Friend WithEvents dataTreeApproversCR As C1FlexDataTree
+    Friend WithEvents ToolStrip5 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNewCR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEditCR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnDeleteCR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnInactiveCR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tabCtrCRNotification As System.Windows.Forms.TabControl
+    Friend WithEvents tabCRNotificationReq As System.Windows.Forms.TabPage
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+End Class
+End Namespace

@@ -1,0 +1,76 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmPOAppSetup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label38 As Label
+    Friend WithEvents Label39 As Label
+    Friend WithEvents Label40 As Label
+    Friend WithEvents Label41 As Label
+    Friend WithEvents Label42 As Label
+    Friend WithEvents Label43 As Label
+    Friend WithEvents Label44 As Label
+    Friend WithEvents Label45 As Label
+    Friend WithEvents Label46 As Label
+    Friend WithEvents Label47 As Label
+    Friend WithEvents txtDefSMSCR As TextBox
+    Friend WithEvents Label48 As Label
+    Friend WithEvents txtDefEmailCR As TextBox
+    Friend WithEvents Label49 As Label
+    Friend WithEvents tabCRNotificationResp As TabPage
+    Friend WithEvents Label50 As Label
+    Friend WithEvents Label51 As Label
+    Friend WithEvents Label52 As Label
+    Friend WithEvents Label53 As Label
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Label55 As Label
+    Friend WithEvents Label56 As Label
+    Friend WithEvents Label57 As Label
+    Friend WithEvents Label58 As Label
+    Friend WithEvents Label59 As Label
+    Friend WithEvents Label60 As Label
+    Friend WithEvents Label61 As Label
+    Friend WithEvents Label62 As Label
+    Friend WithEvents Label63 As Label
+    Friend WithEvents txtDefSMSResponseCR As TextBox
+    Friend WithEvents Label64 As Label
+    Friend WithEvents txtDefEmailResponseCR As TextBox
+    Friend WithEvents Label65 As Label
+    Friend WithEvents dataTreeApproversGL As C1FlexDataTree
+    Friend WithEvents ToolStrip6 As ToolStrip
+    Friend WithEvents btnNewGL As ToolStripButton
+    Friend WithEvents btnEditGL As ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents btnDeleteGL As ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents btnInactiveGL As ToolStripButton
+    Friend WithEvents tabCtrlGLApprover As TabControl
+    Friend WithEvents tabGLApproverReq As TabPage
+    Friend WithEvents Label66 As Label
+    Friend WithEvents Label67 As Label
+    Friend WithEvents Label70 As Label
+    Friend WithEvents Label71 As Label
+    Friend WithEvents Label72 As Label
+    Friend WithEvents Label73 As Label
+    Friend WithEvents Label76 As Label
+    Friend WithEvents Label77 As Label
+    Friend WithEvents txtDefSMSGL As TextBox
+    Friend WithEvents Label78 As Label
+    Friend WithEvents txtDefEmailGL As TextBox
+    Friend WithEvents Label79 As Label
+    Friend WithEvents tabGLApproverRes As TabPage
+    Friend WithEvents Label80 As Label
+    Friend WithEvents Label83 As Label
+    Friend WithEvents Label84 As Label
+    Friend WithEvents Label85 As Label
+    Friend WithEvents Label86 As Label
+    Friend WithEvents Label87 As Label
+    Friend WithEvents Label90 As Label
+    Friend WithEvents Label91 As Label
+    Friend WithEvents Label92 As Label
+    Friend WithEvents Label93 As Label
+    Friend WithEvents txtDefSMSResponseGL As TextBox
+    Friend WithEvents Label94 As Label
+    Friend WithEvents txtDefEmailResponseGL As TextBox
+    Friend WithEvents Label95 As Label
+End Class
+End Namespace

@@ -1,0 +1,69 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Class frmProject
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+	Friend WithEvents Label1 As System.Windows.Forms.Label
+	Friend WithEvents Label2 As System.Windows.Forms.Label
+	Friend WithEvents txtNumber As System.Windows.Forms.TextBox
+	Friend WithEvents txtName As System.Windows.Forms.TextBox
+	Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+	Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+	Friend WithEvents cmdCenterFind As System.Windows.Forms.Button
+	Friend WithEvents txtCenterName As System.Windows.Forms.TextBox
+	Friend WithEvents Label9 As System.Windows.Forms.Label
+	Friend WithEvents cmdCustFind As System.Windows.Forms.Button
+	Friend WithEvents txtCustNumber As System.Windows.Forms.TextBox
+	Friend WithEvents lblCust As System.Windows.Forms.Label
+	Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+	Friend WithEvents dtpPSAccepted As System.Windows.Forms.DateTimePicker
+	Friend WithEvents dtpPSSubmitted As System.Windows.Forms.DateTimePicker
+	Friend WithEvents Label11 As System.Windows.Forms.Label
+	Friend WithEvents Label10 As System.Windows.Forms.Label
+	Friend WithEvents chkPSEstimated As System.Windows.Forms.CheckBox
+	Friend WithEvents chkPSCompleted As System.Windows.Forms.CheckBox
+	Friend WithEvents chkPSBegun As System.Windows.Forms.CheckBox
+	Friend WithEvents chkPSAccept As System.Windows.Forms.CheckBox
+	Friend WithEvents cboStatus As System.Windows.Forms.ComboBox
+	Friend WithEvents Label15 As System.Windows.Forms.Label
+	Friend WithEvents dtpPSActCompleted As System.Windows.Forms.DateTimePicker
+	Friend WithEvents dtpPSEstCompleted As System.Windows.Forms.DateTimePicker
+	Friend WithEvents dtpPSBegins As System.Windows.Forms.DateTimePicker
+	Friend WithEvents Label14 As System.Windows.Forms.Label
+	Friend WithEvents Label13 As System.Windows.Forms.Label
+	Friend WithEvents Label12 As System.Windows.Forms.Label
+	Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+	Friend WithEvents chkRetainActRec As System.Windows.Forms.CheckBox
+	Friend WithEvents dtpRetainActRec As System.Windows.Forms.DateTimePicker
+	Friend WithEvents Label19 As System.Windows.Forms.Label
+	Friend WithEvents chkRetainEstRec As System.Windows.Forms.CheckBox
+	Friend WithEvents dtpRetainEstRec As System.Windows.Forms.DateTimePicker
+	Friend WithEvents Label16 As System.Windows.Forms.Label
+	Friend WithEvents nudRetainAmt As System.Windows.Forms.NumericUpDown
+	Friend WithEvents nudRetainPct As System.Windows.Forms.NumericUpDown
+	Friend WithEvents tpgFiles As System.Windows.Forms.TabPage
+	Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+	Friend WithEvents optTypeProgress As System.Windows.Forms.RadioButton
+	Friend WithEvents optTypeDraw As System.Windows.Forms.RadioButton
+	Friend WithEvents optTypeBudget As System.Windows.Forms.RadioButton
+	Friend WithEvents optTypeTime As System.Windows.Forms.RadioButton
+	Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
+	Friend WithEvents nudDeposit As System.Windows.Forms.NumericUpDown
+	Friend WithEvents Label36 As System.Windows.Forms.Label
+	Friend WithEvents TabPage9 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage11 As System.Windows.Forms.TabPage
+	Friend WithEvents optRetainPct As System.Windows.Forms.RadioButton
+	Friend WithEvents optRetainAmt As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdOk As Button
+    Friend WithEvents cmdCancel As Button
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkDepRec As System.Windows.Forms.CheckBox
+    Friend WithEvents dtpDepositRec As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents txtField10 As TextBox
+End Class
+End Namespace

@@ -1,0 +1,261 @@
+Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmRptAssetListingSetup
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRptAssetListingSetup))
+        Me.gbxSorting = New System.Windows.Forms.GroupBox()
+        Me.optSortNumber = New System.Windows.Forms.RadioButton()
+        Me.optSortName = New System.Windows.Forms.RadioButton()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+        Me.optSelected = New System.Windows.Forms.RadioButton()
+        Me.optAll = New System.Windows.Forms.RadioButton()
+        Me.txtSearch = New System.Windows.Forms.TextBox()
+        Me.optSearch = New System.Windows.Forms.RadioButton()
+        Me.chkInactive = New System.Windows.Forms.CheckBox()
+        Me.lvwNames = New System.Windows.Forms.ListView()
+        Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
+        Me.ColumnHeader4 = New System.Windows.Forms.ColumnHeader()
+        Me.cmdSelectAll = New System.Windows.Forms.Button()
+        Me.gbxSorting.SuspendLayout
+        Me.TableLayoutPanel1.SuspendLayout
+        Me.GroupBox3.SuspendLayout
+        Me.SuspendLayout
+        '
+        'gbxSorting
+        '
+        Me.gbxSorting.Controls.Add(Me.optSortNumber)
+        Me.gbxSorting.Controls.Add(Me.optSortName)
+        Me.gbxSorting.Location = New System.Drawing.Point(12, 12)
+        Me.gbxSorting.Name = "gbxSorting"
+        Me.gbxSorting.Size = New System.Drawing.Size(347, 46)
+        Me.gbxSorting.TabIndex = 0
+        Me.gbxSorting.TabStop = false
+        Me.gbxSorting.Text = "Sorting Options"
+        '
+        'optSortNumber
+        '
+        Me.optSortNumber.AutoSize = true
+        Me.optSortNumber.Location = New System.Drawing.Point(16, 19)
+        Me.optSortNumber.Name = "optSortNumber"
+        Me.optSortNumber.Size = New System.Drawing.Size(82, 17)
+        Me.optSortNumber.TabIndex = 0
+        Me.optSortNumber.Text = "Asset Code"
+        Me.optSortNumber.UseVisualStyleBackColor = true
+        '
+        'optSortName
+        '
+        Me.optSortName.AutoSize = true
+        Me.optSortName.Location = New System.Drawing.Point(136, 19)
+        Me.optSortName.Name = "optSortName"
+        Me.optSortName.Size = New System.Drawing.Size(114, 17)
+        Me.optSortName.TabIndex = 1
+        Me.optSortName.Text = "Asset Description"
+        Me.optSortName.UseVisualStyleBackColor = true
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(215, 356)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 5
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.BackColor = System.Drawing.SystemColors.Control
+        Me.OK_Button.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        Me.OK_Button.UseVisualStyleBackColor = false
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.BackColor = System.Drawing.SystemColors.Control
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Cancel"
+        Me.Cancel_Button.UseVisualStyleBackColor = false
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.optSelected)
+        Me.GroupBox3.Controls.Add(Me.optAll)
+        Me.GroupBox3.Controls.Add(Me.txtSearch)
+        Me.GroupBox3.Controls.Add(Me.optSearch)
+        Me.GroupBox3.Location = New System.Drawing.Point(12, 64)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(347, 72)
+        Me.GroupBox3.TabIndex = 1
+        Me.GroupBox3.TabStop = false
+        Me.GroupBox3.Text = "Filter Fixed Assets"
+        '
+        'optSelected
+        '
+        Me.optSelected.AutoSize = true
+        Me.optSelected.Location = New System.Drawing.Point(136, 19)
+        Me.optSelected.Name = "optSelected"
+        Me.optSelected.Size = New System.Drawing.Size(133, 17)
+        Me.optSelected.TabIndex = 1
+        Me.optSelected.TabStop = true
+        Me.optSelected.Text = "Selected Fixed Assets"
+        Me.optSelected.UseVisualStyleBackColor = true
+        '
+        'optAll
+        '
+        Me.optAll.AutoSize = true
+        Me.optAll.Location = New System.Drawing.Point(16, 19)
+        Me.optAll.Name = "optAll"
+        Me.optAll.Size = New System.Drawing.Size(103, 17)
+        Me.optAll.TabIndex = 0
+        Me.optAll.TabStop = true
+        Me.optAll.Text = "All Fixed Assets"
+        Me.optAll.UseVisualStyleBackColor = true
+        '
+        'txtSearch
+        '
+        Me.txtSearch.Enabled = false
+        Me.txtSearch.Location = New System.Drawing.Point(84, 41)
+        Me.txtSearch.Name = "txtSearch"
+        Me.txtSearch.Size = New System.Drawing.Size(180, 22)
+        Me.txtSearch.TabIndex = 3
+        '
+        'optSearch
+        '
+        Me.optSearch.AutoSize = true
+        Me.optSearch.Location = New System.Drawing.Point(16, 42)
+        Me.optSearch.Name = "optSearch"
+        Me.optSearch.Size = New System.Drawing.Size(62, 17)
+        Me.optSearch.TabIndex = 2
+        Me.optSearch.TabStop = true
+        Me.optSearch.Text = "Search:"
+        Me.optSearch.UseVisualStyleBackColor = true
+        '
+        'chkInactive
+        '
+        Me.chkInactive.AutoSize = true
+        Me.chkInactive.Location = New System.Drawing.Point(11, 324)
+        Me.chkInactive.Name = "chkInactive"
+        Me.chkInactive.Size = New System.Drawing.Size(97, 17)
+        Me.chkInactive.TabIndex = 3
+        Me.chkInactive.Text = "Show Inactive"
+        Me.chkInactive.UseVisualStyleBackColor = true
+        '
+        'lvwNames
+        '
+        Me.lvwNames.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader4})
+        Me.lvwNames.FullRowSelect = true
+        Me.lvwNames.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
+        Me.lvwNames.HideSelection = false
+        Me.lvwNames.Location = New System.Drawing.Point(11, 142)
+        Me.lvwNames.Name = "lvwNames"
+        Me.lvwNames.Size = New System.Drawing.Size(348, 172)
+        Me.lvwNames.TabIndex = 2
+        Me.lvwNames.UseCompatibleStateImageBehavior = false
+        Me.lvwNames.View = System.Windows.Forms.View.Details
+        '
+        'ColumnHeader1
+        '
+        Me.ColumnHeader1.Text = "Number"
+        Me.ColumnHeader1.Width = 80
+        '
+        'ColumnHeader4
+        '
+        Me.ColumnHeader4.Text = "Name"
+        Me.ColumnHeader4.Width = 240
+        '
+        'cmdSelectAll
+        '
+        Me.cmdSelectAll.Location = New System.Drawing.Point(148, 320)
+        Me.cmdSelectAll.Name = "cmdSelectAll"
+        Me.cmdSelectAll.Size = New System.Drawing.Size(75, 23)
+        Me.cmdSelectAll.TabIndex = 4
+        Me.cmdSelectAll.Text = "Select All"
+        Me.cmdSelectAll.UseVisualStyleBackColor = true
+        '
+        'frmRptAssetListingSetup
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6!, 13!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(372, 392)
+        Me.Controls.Add(Me.GroupBox3)
+        Me.Controls.Add(Me.chkInactive)
+        Me.Controls.Add(Me.lvwNames)
+        Me.Controls.Add(Me.cmdSelectAll)
+        Me.Controls.Add(Me.gbxSorting)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.Font = New System.Drawing.Font("Segoe UI", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"),System.Drawing.Icon)
+        Me.MaximizeBox = false
+        Me.MinimizeBox = false
+        Me.Name = "frmRptAssetListingSetup"
+        Me.ShowInTaskbar = false
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Assets Listing"
+        Me.gbxSorting.ResumeLayout(false)
+        Me.gbxSorting.PerformLayout
+        Me.TableLayoutPanel1.ResumeLayout(false)
+        Me.GroupBox3.ResumeLayout(false)
+        Me.GroupBox3.PerformLayout
+        Me.ResumeLayout(false)
+        Me.PerformLayout
+
+End Sub
+    Friend WithEvents gbxSorting As System.Windows.Forms.GroupBox
+    Friend WithEvents optSortNumber As System.Windows.Forms.RadioButton
+    Friend WithEvents optSortName As System.Windows.Forms.RadioButton
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSelected As System.Windows.Forms.RadioButton
+    Friend WithEvents optAll As System.Windows.Forms.RadioButton
+    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents optSearch As System.Windows.Forms.RadioButton
+    Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
+    Friend WithEvents lvwNames As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents cmdSelectAll As System.Windows.Forms.Button
+End Class
+End Namespace

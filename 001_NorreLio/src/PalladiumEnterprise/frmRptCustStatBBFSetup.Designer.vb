@@ -1,0 +1,374 @@
+Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmRptCustStatBBFSetup
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRptCustStatBBFSetup))
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
+        Me.OK_Button = New System.Windows.Forms.Button
+        Me.Cancel_Button = New System.Windows.Forms.Button
+        Me.chkInactive = New System.Windows.Forms.CheckBox
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.optSelected = New System.Windows.Forms.RadioButton
+        Me.optAll = New System.Windows.Forms.RadioButton
+        Me.txtSearch = New System.Windows.Forms.TextBox
+        Me.optSearch = New System.Windows.Forms.RadioButton
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.dtpIncludeOnAfter = New System.Windows.Forms.DateTimePicker
+        Me.chkOmit = New System.Windows.Forms.CheckBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.dtpStatDate = New System.Windows.Forms.DateTimePicker
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.optCustDelMethod = New System.Windows.Forms.RadioButton
+        Me.optEmail = New System.Windows.Forms.RadioButton
+        Me.optPDF = New System.Windows.Forms.RadioButton
+        Me.optPreview = New System.Windows.Forms.RadioButton
+        Me.optPrint = New System.Windows.Forms.RadioButton
+        Me.cmdSelectAll = New System.Windows.Forms.Button
+        Me.lvwNames = New System.Windows.Forms.ListView
+        Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(235, 443)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 6
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.BackColor = System.Drawing.SystemColors.Control
+        Me.OK_Button.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        Me.OK_Button.UseVisualStyleBackColor = False
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.BackColor = System.Drawing.SystemColors.Control
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Cancel"
+        Me.Cancel_Button.UseVisualStyleBackColor = False
+        '
+        'chkInactive
+        '
+        Me.chkInactive.AutoSize = True
+        Me.chkInactive.Location = New System.Drawing.Point(12, 450)
+        Me.chkInactive.Name = "chkInactive"
+        Me.chkInactive.Size = New System.Drawing.Size(97, 17)
+        Me.chkInactive.TabIndex = 4
+        Me.chkInactive.Text = "Show Inactive"
+        Me.chkInactive.UseVisualStyleBackColor = True
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.optSelected)
+        Me.GroupBox2.Controls.Add(Me.optAll)
+        Me.GroupBox2.Controls.Add(Me.txtSearch)
+        Me.GroupBox2.Controls.Add(Me.optSearch)
+        Me.GroupBox2.Location = New System.Drawing.Point(12, 111)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(366, 73)
+        Me.GroupBox2.TabIndex = 1
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Filter #Cust#s"
+        '
+        'optSelected
+        '
+        Me.optSelected.AutoSize = True
+        Me.optSelected.Location = New System.Drawing.Point(122, 19)
+        Me.optSelected.Name = "optSelected"
+        Me.optSelected.Size = New System.Drawing.Size(110, 17)
+        Me.optSelected.TabIndex = 1
+        Me.optSelected.TabStop = True
+        Me.optSelected.Text = "Selected #Cust#s"
+        Me.optSelected.UseVisualStyleBackColor = True
+        '
+        'optAll
+        '
+        Me.optAll.AutoSize = True
+        Me.optAll.Location = New System.Drawing.Point(16, 19)
+        Me.optAll.Name = "optAll"
+        Me.optAll.Size = New System.Drawing.Size(79, 17)
+        Me.optAll.TabIndex = 0
+        Me.optAll.TabStop = True
+        Me.optAll.Text = "All #Cust#s"
+        Me.optAll.UseVisualStyleBackColor = True
+        '
+        'txtSearch
+        '
+        Me.txtSearch.Enabled = False
+        Me.txtSearch.Location = New System.Drawing.Point(84, 41)
+        Me.txtSearch.Name = "txtSearch"
+        Me.txtSearch.Size = New System.Drawing.Size(180, 22)
+        Me.txtSearch.TabIndex = 2
+        '
+        'optSearch
+        '
+        Me.optSearch.AutoSize = True
+        Me.optSearch.Location = New System.Drawing.Point(16, 42)
+        Me.optSearch.Name = "optSearch"
+        Me.optSearch.Size = New System.Drawing.Size(62, 17)
+        Me.optSearch.TabIndex = 3
+        Me.optSearch.TabStop = True
+        Me.optSearch.Text = "Search:"
+        Me.optSearch.UseVisualStyleBackColor = True
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.Label2)
+        Me.GroupBox3.Controls.Add(Me.dtpIncludeOnAfter)
+        Me.GroupBox3.Controls.Add(Me.chkOmit)
+        Me.GroupBox3.Controls.Add(Me.Label1)
+        Me.GroupBox3.Controls.Add(Me.dtpStatDate)
+        Me.GroupBox3.Location = New System.Drawing.Point(12, 12)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(366, 93)
+        Me.GroupBox3.TabIndex = 0
+        Me.GroupBox3.TabStop = False
+        Me.GroupBox3.Text = "Options"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(18, 44)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(89, 13)
+        Me.Label2.TabIndex = 4
+        Me.Label2.Text = "Statement Date:"
+        '
+        'dtpIncludeOnAfter
+        '
+        Me.dtpIncludeOnAfter.Location = New System.Drawing.Point(193, 17)
+        Me.dtpIncludeOnAfter.Name = "dtpIncludeOnAfter"
+        Me.dtpIncludeOnAfter.Size = New System.Drawing.Size(135, 22)
+        Me.dtpIncludeOnAfter.TabIndex = 0
+        Me.dtpIncludeOnAfter.Value = New Date(2007, 5, 27, 0, 0, 0, 0)
+        '
+        'chkOmit
+        '
+        Me.chkOmit.AutoSize = True
+        Me.chkOmit.Location = New System.Drawing.Point(34, 67)
+        Me.chkOmit.Name = "chkOmit"
+        Me.chkOmit.Size = New System.Drawing.Size(114, 17)
+        Me.chkOmit.TabIndex = 2
+        Me.chkOmit.Text = "Omit Zero Balance"
+        Me.chkOmit.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(18, 20)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(169, 13)
+        Me.Label1.TabIndex = 3
+        Me.Label1.Text = "Include Detail Dated On / After:"
+        '
+        'dtpStatDate
+        '
+        Me.dtpStatDate.Location = New System.Drawing.Point(193, 41)
+        Me.dtpStatDate.Name = "dtpStatDate"
+        Me.dtpStatDate.Size = New System.Drawing.Size(135, 22)
+        Me.dtpStatDate.TabIndex = 1
+        Me.dtpStatDate.Value = New Date(2007, 5, 27, 0, 0, 0, 0)
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.optCustDelMethod)
+        Me.GroupBox1.Controls.Add(Me.optEmail)
+        Me.GroupBox1.Controls.Add(Me.optPDF)
+        Me.GroupBox1.Controls.Add(Me.optPreview)
+        Me.GroupBox1.Controls.Add(Me.optPrint)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 190)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(366, 65)
+        Me.GroupBox1.TabIndex = 2
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Delivery Method"
+        '
+        'optCustDelMethod
+        '
+        Me.optCustDelMethod.AutoSize = True
+        Me.optCustDelMethod.Location = New System.Drawing.Point(193, 19)
+        Me.optCustDelMethod.Name = "optCustDelMethod"
+        Me.optCustDelMethod.Size = New System.Drawing.Size(140, 17)
+        Me.optCustDelMethod.TabIndex = 3
+        Me.optCustDelMethod.Text = "#Cust# Delivery Method"
+        Me.optCustDelMethod.UseVisualStyleBackColor = True
+        '
+        'optEmail
+        '
+        Me.optEmail.AutoSize = True
+        Me.optEmail.Location = New System.Drawing.Point(17, 42)
+        Me.optEmail.Name = "optEmail"
+        Me.optEmail.Size = New System.Drawing.Size(164, 17)
+        Me.optEmail.TabIndex = 4
+        Me.optEmail.Text = "Email (with address) else Print"
+        Me.optEmail.UseVisualStyleBackColor = True
+        '
+        'optPDF
+        '
+        Me.optPDF.AutoSize = True
+        Me.optPDF.Location = New System.Drawing.Point(142, 19)
+        Me.optPDF.Name = "optPDF"
+        Me.optPDF.Size = New System.Drawing.Size(46, 17)
+        Me.optPDF.TabIndex = 2
+        Me.optPDF.Text = "PDF"
+        Me.optPDF.UseVisualStyleBackColor = True
+        '
+        'optPreview
+        '
+        Me.optPreview.AutoSize = True
+        Me.optPreview.Checked = True
+        Me.optPreview.Location = New System.Drawing.Point(72, 19)
+        Me.optPreview.Name = "optPreview"
+        Me.optPreview.Size = New System.Drawing.Size(63, 17)
+        Me.optPreview.TabIndex = 1
+        Me.optPreview.TabStop = True
+        Me.optPreview.Text = "Preview"
+        Me.optPreview.UseVisualStyleBackColor = True
+        '
+        'optPrint
+        '
+        Me.optPrint.AutoSize = True
+        Me.optPrint.Location = New System.Drawing.Point(17, 19)
+        Me.optPrint.Name = "optPrint"
+        Me.optPrint.Size = New System.Drawing.Size(46, 17)
+        Me.optPrint.TabIndex = 0
+        Me.optPrint.Text = "Print"
+        Me.optPrint.UseVisualStyleBackColor = True
+        '
+        'cmdSelectAll
+        '
+        Me.cmdSelectAll.Location = New System.Drawing.Point(134, 446)
+        Me.cmdSelectAll.Name = "cmdSelectAll"
+        Me.cmdSelectAll.Size = New System.Drawing.Size(75, 23)
+        Me.cmdSelectAll.TabIndex = 5
+        Me.cmdSelectAll.Text = "Select All"
+        Me.cmdSelectAll.UseVisualStyleBackColor = True
+        '
+        'lvwNames
+        '
+        Me.lvwNames.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader2})
+        Me.lvwNames.FullRowSelect = True
+        Me.lvwNames.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
+        Me.lvwNames.HideSelection = False
+        Me.lvwNames.Location = New System.Drawing.Point(12, 261)
+        Me.lvwNames.Name = "lvwNames"
+        Me.lvwNames.Size = New System.Drawing.Size(366, 172)
+        Me.lvwNames.TabIndex = 3
+        Me.lvwNames.UseCompatibleStateImageBehavior = False
+        Me.lvwNames.View = System.Windows.Forms.View.Details
+        '
+        'ColumnHeader2
+        '
+        Me.ColumnHeader2.Text = "Name"
+        Me.ColumnHeader2.Width = 310
+        '
+        'frmRptCustStatBBFSetup
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(393, 484)
+        Me.Controls.Add(Me.chkInactive)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox3)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.cmdSelectAll)
+        Me.Controls.Add(Me.lvwNames)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.Font = New System.Drawing.Font("Segoe UI", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmRptCustStatBBFSetup"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Balance Brought Forward Statements"
+        Me.TopMost = True
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox3.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents optSelected As System.Windows.Forms.RadioButton
+    Friend WithEvents optAll As System.Windows.Forms.RadioButton
+    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents optSearch As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkOmit As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpStatDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents optCustDelMethod As System.Windows.Forms.RadioButton
+    Friend WithEvents optEmail As System.Windows.Forms.RadioButton
+    Friend WithEvents optPDF As System.Windows.Forms.RadioButton
+    Friend WithEvents optPreview As System.Windows.Forms.RadioButton
+    Friend WithEvents optPrint As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdSelectAll As System.Windows.Forms.Button
+    Friend WithEvents lvwNames As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents dtpIncludeOnAfter As System.Windows.Forms.DateTimePicker
+
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class winVendorReconWorksheet
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class winContractBillingInvoices
+    Inherits System.Windows.Window
+
+End Class
+End Namespace

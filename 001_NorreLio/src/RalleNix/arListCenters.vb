@@ -1,0 +1,13 @@
+Namespace NorreLio.RalleNix
+Partial Public Class arListCenters
+
+    ''' <summary>
+    ''' InitializeComponent binds detail rows to tblCenters; CoName and Footer parameters default
+    ''' empty.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+End Class
+End Namespace

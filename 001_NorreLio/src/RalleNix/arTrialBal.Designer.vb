@@ -1,0 +1,576 @@
+Namespace NorreLio.RalleNix
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class arTrialBal
+    Inherits GrapeCity.ActiveReports.SectionReport
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'NOTE: The following procedure is required by the ActiveReports Designer
+    'It can be modified using the ActiveReports Designer... 
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arTrialBal))
+Me.Section3 = New GrapeCity.ActiveReports.SectionReportModel.Detail()
+Me.AcctNumber1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Description1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Debits1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Credits1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Section1 = New GrapeCity.ActiveReports.SectionReportModel.ReportHeader()
+Me.Section4_ReportFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.ReportFooter()
+Me.TotalDebits1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.TotalCredits1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Text2 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+Me.NetIncome1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Section2 = New GrapeCity.ActiveReports.SectionReportModel.PageHeader()
+Me.CoName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.Text6 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+Me.ReportInfo1 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+Me.Label1 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+Me.Label2 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
+Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
+Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
+Me.GroupNameType1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
+Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
+Me.DsTrialBal1 = New NorreLio.RalleNix.dsTrialBal()
+Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+Me.Title = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+Me.TotalRevenueDebits = New GrapeCity.ActiveReports.Data.Field()
+Me.TotalRevenueCredits = New GrapeCity.ActiveReports.Data.Field()
+Me.TotalExpenseDebits = New GrapeCity.ActiveReports.Data.Field()
+Me.TotalExpenseCredits = New GrapeCity.ActiveReports.Data.Field()
+Me.RevenueCount = New GrapeCity.ActiveReports.Data.Field()
+Me.ExpenseCount = New GrapeCity.ActiveReports.Data.Field()
+Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+Me.Currency = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+Me.ProfitAfterTax = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
+Me.ReportInfo3 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+Me.ReportInfo4 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
+CType(Me.AcctNumber1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Description1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Debits1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Credits1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.TotalDebits1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.TotalCredits1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Text2,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.NetIncome1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.CoName1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Text6,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.ReportInfo1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Label1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Label2,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.Text14,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.ReportInfo2,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.GroupNameType1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.DsTrialBal1,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.ReportInfo3,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me.ReportInfo4,System.ComponentModel.ISupportInitialize).BeginInit
+CType(Me,System.ComponentModel.ISupportInitialize).BeginInit
+'
+'Section3
+'
+Me.Section3.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.Debits1, Me.AcctNumber1, Me.Description1, Me.Credits1})
+Me.Section3.Height = 0.1318898!
+Me.Section3.KeepTogether = true
+Me.Section3.Name = "Section3"
+'
+'AcctNumber1
+'
+Me.AcctNumber1.DataField = "AcctNumber"
+Me.AcctNumber1.Height = 0.17!
+Me.AcctNumber1.Left = 0.083!
+Me.AcctNumber1.Name = "AcctNumber1"
+Me.AcctNumber1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: left"
+Me.AcctNumber1.Text = "AcctNumber"
+Me.AcctNumber1.Top = 0!
+Me.AcctNumber1.Width = 1.447!
+'
+'Description1
+'
+Me.Description1.DataField = "Description"
+Me.Description1.Height = 0.17!
+Me.Description1.Left = 1.6!
+Me.Description1.Name = "Description1"
+Me.Description1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: left"
+Me.Description1.Text = "Description"
+Me.Description1.Top = 0!
+Me.Description1.Width = 3!
+'
+'Debits1
+'
+Me.Debits1.DataField = "Debits"
+Me.Debits1.Height = 0.17!
+Me.Debits1.Left = 4.538!
+Me.Debits1.Name = "Debits1"
+Me.Debits1.OutputFormat = resources.GetString("Debits1.OutputFormat")
+Me.Debits1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.Debits1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: right; w"& _ 
+    "hite-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: nowrap"
+Me.Debits1.Text = "Debits"
+Me.Debits1.Top = 0!
+Me.Debits1.Width = 1.642!
+'
+'Credits1
+'
+Me.Credits1.DataField = "Credits"
+Me.Credits1.Height = 0.17!
+Me.Credits1.Left = 6.236!
+Me.Credits1.Name = "Credits1"
+Me.Credits1.OutputFormat = resources.GetString("Credits1.OutputFormat")
+Me.Credits1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.Credits1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: right; w"& _ 
+    "hite-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: nowrap"
+Me.Credits1.Text = "Credits"
+Me.Credits1.Top = 0!
+Me.Credits1.Width = 1.5!
+'
+'Section1
+'
+Me.Section1.Height = 0.1527778!
+Me.Section1.Name = "Section1"
+'
+'Section4_ReportFooterSection1
+'
+Me.Section4_ReportFooterSection1.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.TotalDebits1, Me.TotalCredits1, Me.Text2, Me.NetIncome1, Me.ReportInfo3})
+Me.Section4_ReportFooterSection1.Height = 0.4687501!
+Me.Section4_ReportFooterSection1.KeepTogether = true
+Me.Section4_ReportFooterSection1.Name = "Section4_ReportFooterSection1"
+'
+'TotalDebits1
+'
+Me.TotalDebits1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Double
+Me.TotalDebits1.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+Me.TotalDebits1.DataField = "Debits"
+Me.TotalDebits1.Height = 0.1456667!
+Me.TotalDebits1.Left = 4.538!
+Me.TotalDebits1.Name = "TotalDebits1"
+Me.TotalDebits1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.TotalDebits1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: right; w"& _ 
+    "hite-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: nowrap"
+Me.TotalDebits1.SummaryGroup = "Section1"
+Me.TotalDebits1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+Me.TotalDebits1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+Me.TotalDebits1.Text = "{#TotalDebits}"
+Me.TotalDebits1.Top = 0!
+Me.TotalDebits1.Width = 1.642!
+'
+'TotalCredits1
+'
+Me.TotalCredits1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Double
+Me.TotalCredits1.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+Me.TotalCredits1.DataField = "Credits"
+Me.TotalCredits1.Height = 0.146!
+Me.TotalCredits1.Left = 6.236!
+Me.TotalCredits1.Name = "TotalCredits1"
+Me.TotalCredits1.OutputFormat = resources.GetString("TotalCredits1.OutputFormat")
+Me.TotalCredits1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.TotalCredits1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: right; w"& _ 
+    "hite-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: nowrap"
+Me.TotalCredits1.SummaryGroup = "Section1"
+Me.TotalCredits1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+Me.TotalCredits1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal
+Me.TotalCredits1.Text = "{#TotalCredits}"
+Me.TotalCredits1.Top = 0!
+Me.TotalCredits1.Width = 1.5!
+'
+'Text2
+'
+Me.Text2.DataField = "=param:ProfitAfterTax"
+Me.Text2.Height = 0.167!
+Me.Text2.HyperLink = Nothing
+Me.Text2.Left = 4.538!
+Me.Text2.Name = "Text2"
+Me.Text2.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.Text2.Style = "background-color: White; color: Black; font-size: 6.75pt; font-weight: bold; tex"& _ 
+    "t-align: right; white-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: no"& _ 
+    "wrap"
+Me.Text2.Text = "PROFIT AFTER TAX"
+Me.Text2.Top = 0.25!
+Me.Text2.Width = 1.642!
+'
+'NetIncome1
+'
+Me.NetIncome1.DataField = "'= [@NetIncome]"
+Me.NetIncome1.Height = 0.1670001!
+Me.NetIncome1.Left = 6.236!
+Me.NetIncome1.Name = "NetIncome1"
+Me.NetIncome1.OutputFormat = resources.GetString("NetIncome1.OutputFormat")
+Me.NetIncome1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.NetIncome1.Style = "background-color: White; color: Black; font-size: 6.75pt; font-weight: bold; te"& _ 
+    "xt-align: right; white-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: n"& _ 
+    "owrap"
+Me.NetIncome1.Text = "'= [@NetIncome]"
+Me.NetIncome1.Top = 0.25!
+Me.NetIncome1.Width = 1.5!
+'
+'Section2
+'
+Me.Section2.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.CoName1, Me.Text6, Me.ReportInfo1, Me.Label1, Me.Label2, Me.ReportInfo4})
+Me.Section2.Height = 0.7118751!
+Me.Section2.Name = "Section2"
+'
+'CoName1
+'
+Me.CoName1.CanGrow = false
+Me.CoName1.DataField = "=param:CoName"
+Me.CoName1.Height = 0.25!
+Me.CoName1.Left = 0.083!
+Me.CoName1.Name = "CoName1"
+Me.CoName1.Style = "background-color: White; color: Black; font-size: 14pt; font-weight: bold; text-"& _ 
+    "align: left"
+Me.CoName1.Text = "Company Name"
+Me.CoName1.Top = 0.083!
+Me.CoName1.Width = 7.653!
+'
+'Text6
+'
+Me.Text6.DataField = "=""Trial Balance "" + param:Title + "" "" + param:Currency"
+Me.Text6.Height = 0.1534722!
+Me.Text6.HyperLink = Nothing
+Me.Text6.Left = 0.083!
+Me.Text6.Name = "Text6"
+Me.Text6.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
+Me.Text6.Text = "Trial Balance"
+Me.Text6.Top = 0.3333333!
+Me.Text6.Width = 7.667!
+'
+'ReportInfo1
+'
+Me.ReportInfo1.FormatString = "Page {PageNumber} of {PageCount}"
+Me.ReportInfo1.Height = 0.2!
+Me.ReportInfo1.Left = 0.08300018!
+Me.ReportInfo1.Name = "ReportInfo1"
+Me.ReportInfo1.Style = "text-align: right"
+Me.ReportInfo1.Top = 0.083!
+Me.ReportInfo1.Width = 7.653!
+'
+'Label1
+'
+Me.Label1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+Me.Label1.DataField = ""
+Me.Label1.Height = 0.15!
+Me.Label1.HyperLink = Nothing
+Me.Label1.Left = 4.538!
+Me.Label1.Name = "Label1"
+Me.Label1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.Label1.ShrinkToFit = true
+Me.Label1.Style = "font-size: 6.75pt; text-align: right; white-space: nowrap; ddo-shrink-to-fit: tr"& _ 
+    "ue; ddo-wrap-mode: nowrap"
+Me.Label1.Text = "Debits"
+Me.Label1.Top = 0.55!
+Me.Label1.Width = 1.642!
+'
+'Label2
+'
+Me.Label2.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
+Me.Label2.Height = 0.15!
+Me.Label2.HyperLink = Nothing
+Me.Label2.Left = 6.236!
+Me.Label2.Name = "Label2"
+Me.Label2.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.Label2.ShrinkToFit = true
+Me.Label2.Style = "font-size: 6.75pt; text-align: right; white-space: nowrap; ddo-shrink-to-fit: tr"& _ 
+    "ue; ddo-wrap-mode: nowrap"
+Me.Label2.Text = "Credits"
+Me.Label2.Top = 0.55!
+Me.Label2.Width = 1.5!
+'
+'Section5
+'
+Me.Section5.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.Text14, Me.ReportInfo2})
+Me.Section5.Height = 0.2833333!
+Me.Section5.Name = "Section5"
+'
+'Text14
+'
+Me.Text14.DataField = "=param:Footer"
+Me.Text14.Height = 0.15!
+Me.Text14.HyperLink = Nothing
+Me.Text14.Left = 0.08299994!
+Me.Text14.Name = "Text14"
+Me.Text14.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
+Me.Text14.ShrinkToFit = true
+Me.Text14.Style = "background-color: White; color: DimGray; font-size: 8pt; font-style: italic; tex"& _ 
+    "t-align: right; white-space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: no"& _ 
+    "wrap"
+Me.Text14.Text = "Powered by Northwind Systems Inc.® - ©2017 (www.northwind.example)"
+Me.Text14.Top = 0.08333334!
+Me.Text14.Width = 7.666667!
+'
+'ReportInfo2
+'
+Me.ReportInfo2.FormatString = "Printed On: {RunDateTime:}"
+Me.ReportInfo2.Height = 0.15!
+Me.ReportInfo2.Left = 0.083!
+Me.ReportInfo2.Name = "ReportInfo2"
+Me.ReportInfo2.Style = ""
+Me.ReportInfo2.Top = 0.083!
+Me.ReportInfo2.Width = 7.653001!
+'
+'GroupHeaderSection1
+'
+Me.GroupHeaderSection1.Controls.AddRange(New GrapeCity.ActiveReports.SectionReportModel.ARControl() {Me.GroupNameType1})
+Me.GroupHeaderSection1.DataField = "Type"
+Me.GroupHeaderSection1.Height = 0.2055556!
+Me.GroupHeaderSection1.KeepTogether = true
+Me.GroupHeaderSection1.Name = "GroupHeaderSection1"
+'
+'GroupNameType1
+'
+Me.GroupNameType1.CanGrow = false
+Me.GroupNameType1.DataField = "Type"
+Me.GroupNameType1.Height = 0.1534722!
+Me.GroupNameType1.Left = 0.083!
+Me.GroupNameType1.Name = "GroupNameType1"
+Me.GroupNameType1.Style = "background-color: White; color: Black; font-size: 8pt; font-weight: bold; text-"& _ 
+    "align: left"
+Me.GroupNameType1.Text = "GroupName Type"
+Me.GroupNameType1.Top = 0!
+Me.GroupNameType1.Width = 7.653!
+'
+'GroupFooterSection1
+'
+Me.GroupFooterSection1.Height = 0.07986111!
+Me.GroupFooterSection1.KeepTogether = true
+Me.GroupFooterSection1.Name = "GroupFooterSection1"
+Me.GroupFooterSection1.Visible = false
+'
+'DsTrialBal1
+'
+Me.DsTrialBal1.DataSetName = "dsTrialBal"
+Me.DsTrialBal1.SchemaSerializationMode = System.Data.SchemaSerializationMode.IncludeSchema
+'
+'CoName
+'
+Me.CoName.DefaultValue = ""
+Me.CoName.Key = "CoName"
+Me.CoName.Prompt = Nothing
+Me.CoName.PromptUser = false
+Me.CoName.QueryCreated = false
+Me.CoName.Tag = Nothing
+Me.CoName.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+'
+'Title
+'
+Me.Title.DefaultValue = ""
+Me.Title.Key = "Title"
+Me.Title.Prompt = Nothing
+Me.Title.PromptUser = false
+Me.Title.QueryCreated = false
+Me.Title.Tag = Nothing
+Me.Title.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+'
+'TotalRevenueDebits
+'
+Me.TotalRevenueDebits.DefaultValue = Nothing
+Me.TotalRevenueDebits.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.None
+Me.TotalRevenueDebits.Formula = Nothing
+Me.TotalRevenueDebits.Name = "TotalRevenueDebits"
+Me.TotalRevenueDebits.Tag = Nothing
+'
+'TotalRevenueCredits
+'
+Me.TotalRevenueCredits.DefaultValue = Nothing
+Me.TotalRevenueCredits.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.None
+Me.TotalRevenueCredits.Formula = Nothing
+Me.TotalRevenueCredits.Name = "TotalRevenueCredits"
+Me.TotalRevenueCredits.Tag = Nothing
+'
+'TotalExpenseDebits
+'
+Me.TotalExpenseDebits.DefaultValue = Nothing
+Me.TotalExpenseDebits.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.None
+Me.TotalExpenseDebits.Formula = Nothing
+Me.TotalExpenseDebits.Name = "TotalExpenseDebits"
+Me.TotalExpenseDebits.Tag = Nothing
+'
+'TotalExpenseCredits
+'
+Me.TotalExpenseCredits.DefaultValue = Nothing
+Me.TotalExpenseCredits.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.None
+Me.TotalExpenseCredits.Formula = Nothing
+Me.TotalExpenseCredits.Name = "TotalExpenseCredits"
+Me.TotalExpenseCredits.Tag = Nothing
+'
+'RevenueCount
+'
+Me.RevenueCount.DefaultValue = Nothing
+Me.RevenueCount.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.None
+Me.RevenueCount.Formula = Nothing
+Me.RevenueCount.Name = "RevenueCount"
+Me.RevenueCount.Tag = Nothing
+'
+'ExpenseCount
+'
+Me.ExpenseCount.DefaultValue = Nothing
+Me.ExpenseCount.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.None
+Me.ExpenseCount.Formula = Nothing
+Me.ExpenseCount.Name = "ExpenseCount"
+Me.ExpenseCount.Tag = Nothing
+'
+'DecimalPlaces
+'
+Me.DecimalPlaces.DefaultValue = "0"
+Me.DecimalPlaces.Key = "DecimalPlaces"
+Me.DecimalPlaces.Prompt = Nothing
+Me.DecimalPlaces.PromptUser = false
+Me.DecimalPlaces.QueryCreated = false
+Me.DecimalPlaces.Tag = Nothing
+Me.DecimalPlaces.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+'
+'Footer
+'
+Me.Footer.DefaultValue = ""
+Me.Footer.Key = "Footer"
+Me.Footer.Prompt = Nothing
+Me.Footer.PromptUser = false
+Me.Footer.QueryCreated = false
+Me.Footer.Tag = Nothing
+Me.Footer.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+'
+'Currency
+'
+Me.Currency.DefaultValue = ""
+Me.Currency.Key = "Currency"
+Me.Currency.Prompt = Nothing
+Me.Currency.PromptUser = false
+Me.Currency.QueryCreated = false
+Me.Currency.Tag = Nothing
+Me.Currency.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+'
+'ProfitAfterTax
+'
+Me.ProfitAfterTax.DefaultValue = ""
+Me.ProfitAfterTax.Key = "ProfitAfterTax"
+Me.ProfitAfterTax.Prompt = Nothing
+Me.ProfitAfterTax.PromptUser = false
+Me.ProfitAfterTax.QueryCreated = false
+Me.ProfitAfterTax.Tag = Nothing
+Me.ProfitAfterTax.Type = GrapeCity.ActiveReports.SectionReportModel.Parameter.DataType.[String]
+'
+'ReportInfo3
+'
+Me.ReportInfo3.FormatString = " "
+Me.ReportInfo3.Height = 0.417!
+Me.ReportInfo3.Left = 0.083!
+Me.ReportInfo3.Name = "ReportInfo3"
+Me.ReportInfo3.Style = ""
+Me.ReportInfo3.Top = 0!
+Me.ReportInfo3.Width = 4.454666!
+'
+'ReportInfo4
+'
+Me.ReportInfo4.FormatString = " "
+Me.ReportInfo4.Height = 0.192875!
+Me.ReportInfo4.Left = 0.083!
+Me.ReportInfo4.Name = "ReportInfo4"
+Me.ReportInfo4.Style = ""
+Me.ReportInfo4.Top = 0.5190001!
+Me.ReportInfo4.Width = 4.455!
+'
+'arTrialBal
+'
+Me.MasterReport = false
+Me.CalculatedFields.Add(Me.TotalRevenueDebits)
+Me.CalculatedFields.Add(Me.TotalRevenueCredits)
+Me.CalculatedFields.Add(Me.TotalExpenseDebits)
+Me.CalculatedFields.Add(Me.TotalExpenseCredits)
+Me.CalculatedFields.Add(Me.RevenueCount)
+Me.CalculatedFields.Add(Me.ExpenseCount)
+Me.DataMember = "tblTrialBal"
+Me.DataSource = Me.DsTrialBal1
+Me.PageSettings.DefaultPaperSize = false
+Me.PageSettings.Margins.Bottom = 0.1930556!
+Me.PageSettings.Margins.Left = 0.2368056!
+Me.PageSettings.Margins.Right = 0.2381945!
+Me.PageSettings.Margins.Top = 0.1666667!
+Me.PageSettings.Orientation = GrapeCity.ActiveReports.Document.Section.PageOrientation.Portrait
+Me.PageSettings.PaperHeight = 11.69291!
+Me.PageSettings.PaperKind = System.Drawing.Printing.PaperKind.A4
+Me.PageSettings.PaperWidth = 8.267716!
+Me.Parameters.AddRange(New GrapeCity.ActiveReports.SectionReportModel.Parameter() {Me.CoName, Me.Title, Me.DecimalPlaces, Me.Footer, Me.Currency, Me.ProfitAfterTax})
+Me.PrintWidth = 7.791667!
+Me.Sections.Add(Me.Section1)
+Me.Sections.Add(Me.Section2)
+Me.Sections.Add(Me.GroupHeaderSection1)
+Me.Sections.Add(Me.Section3)
+Me.Sections.Add(Me.GroupFooterSection1)
+Me.Sections.Add(Me.Section5)
+Me.Sections.Add(Me.Section4_ReportFooterSection1)
+Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Arial; font-style: normal; text-decoration: none; font-weight: normal; color"& _ 
+            ": Black; ddo-char-set: 186; font-size: 8pt", "Normal"))
+Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-size: 16pt; font-weight: bold", "Heading1", "Normal"))
+Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-family: Times New Roman; font-size: 14pt; font-weight: bold; font-style: italic", "Heading2", "Normal"))
+Me.StyleSheet.Add(New DDCssLib.StyleSheetRule("font-size: 13pt; font-weight: bold", "Heading3", "Normal"))
+CType(Me.AcctNumber1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Description1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Debits1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Credits1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.TotalDebits1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.TotalCredits1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Text2,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.NetIncome1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.CoName1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Text6,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.ReportInfo1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Label1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Label2,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.Text14,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.ReportInfo2,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.GroupNameType1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.DsTrialBal1,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.ReportInfo3,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me.ReportInfo4,System.ComponentModel.ISupportInitialize).EndInit
+CType(Me,System.ComponentModel.ISupportInitialize).EndInit
+
+End Sub
+    Private WithEvents Section3 As GrapeCity.ActiveReports.SectionReportModel.Detail
+    Private WithEvents AcctNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Description1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Debits1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Credits1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Section1 As GrapeCity.ActiveReports.SectionReportModel.ReportHeader
+    Private WithEvents Section4_ReportFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.ReportFooter
+    Private WithEvents TotalCredits1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Text2 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents NetIncome1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Section2 As GrapeCity.ActiveReports.SectionReportModel.PageHeader
+    Private WithEvents CoName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents Text6 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
+    Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
+    Private WithEvents GroupNameType1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
+    Friend WithEvents DsTrialBal1 As NorreLio.RalleNix.dsTrialBal
+    Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents Title As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Friend WithEvents TotalRevenueDebits As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents Field1 As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents TotalRevenueCredits As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents Field2 As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents TotalExpenseDebits As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents Field3 As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents TotalExpenseCredits As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents Field4 As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents RevenueCount As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents Field5 As GrapeCity.ActiveReports.Data.Field
+    Friend WithEvents ExpenseCount As GrapeCity.ActiveReports.Data.Field
+    Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Friend WithEvents Currency As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Private WithEvents TotalDebits1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Friend WithEvents ProfitAfterTax As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Private WithEvents ReportInfo3 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+    Private WithEvents ReportInfo4 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
+End Class
+End Namespace

@@ -1,0 +1,73 @@
+Namespace NorreLio.RalleNix
+Partial Class frmCustomer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSuburb As System.Windows.Forms.TextBox
+    Friend WithEvents lblContact2 As System.Windows.Forms.Label
+    Friend WithEvents txtContact2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmailOso As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents pnlNationalAccounts As System.Windows.Forms.Panel
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents cboNAPrintMethod As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSalesPersonReq As System.Windows.Forms.Label
+    Friend WithEvents lblContPriceReq As System.Windows.Forms.Label
+    Friend WithEvents lblTradeDiscReq As System.Windows.Forms.Label
+    Friend WithEvents ColumnHeader27 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader28 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblDeliveryMethodReq As System.Windows.Forms.Label
+    Friend WithEvents cboDeliveryMethod As System.Windows.Forms.ComboBox
+    Friend WithEvents tpgPrices As System.Windows.Forms.TabPage
+    Friend WithEvents flxItemCustomers As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents tbarCustomerPrice As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnCustomerPriceNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnCustomerPriceDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents lblPhoneReq As System.Windows.Forms.Label
+    Friend WithEvents lblCityReq As System.Windows.Forms.Label
+    Friend WithEvents lblStreet1Req As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents lblDelMethod As System.Windows.Forms.Label
+    Friend WithEvents cboDelMethod As System.Windows.Forms.ComboBox
+    Friend WithEvents ColumnHeader29 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents btnCustomerItems As System.Windows.Forms.Button
+    Friend WithEvents btnLinkedIn As System.Windows.Forms.Button
+    Friend WithEvents btnFacebook As System.Windows.Forms.Button
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txtLinkedIn As System.Windows.Forms.TextBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents txtFacebook As System.Windows.Forms.TextBox
+    Friend WithEvents chkField16 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkField15 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkField14 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkField13 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkField18 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkField17 As System.Windows.Forms.CheckBox
+    Friend WithEvents lblField18 As System.Windows.Forms.Label
+    Friend WithEvents lblField17 As System.Windows.Forms.Label
+    Friend WithEvents lblField16 As System.Windows.Forms.Label
+    Friend WithEvents lblField15 As System.Windows.Forms.Label
+    Friend WithEvents lblField13 As System.Windows.Forms.Label
+    Friend WithEvents lblField14 As System.Windows.Forms.Label
+    Friend WithEvents tpgEnquiry As System.Windows.Forms.TabPage
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents dtpDelToSat As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelToFri As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelToThu As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelToWed As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelToTue As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelToMon As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelToSun As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents dtpDelFromSat As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelFromFri As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelFromThu As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelFromWed As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelFromTue As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpDelFromMon As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chkDelSat As System.Windows.Forms.CheckBox
+End Class
+End Namespace

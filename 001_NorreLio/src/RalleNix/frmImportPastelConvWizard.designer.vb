@@ -1,0 +1,71 @@
+Namespace NorreLio.RalleNix
+Partial Class frmImportPastelConvWizard
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ColumnHeader14 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblWizGLData As System.Windows.Forms.Label
+    Friend WithEvents chkWizGLAcc As System.Windows.Forms.CheckBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents pnlWizSteps As System.Windows.Forms.Panel
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents chkOpenItems As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMasterfiles As System.Windows.Forms.CheckBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents chkGLTransactions As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVendorInvoices As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCustomerInvoices As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSalesPersons As System.Windows.Forms.CheckBox
+    Friend WithEvents chkInventory As System.Windows.Forms.CheckBox
+    Friend WithEvents chkVendors As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCustomers As System.Windows.Forms.CheckBox
+    Friend WithEvents chkGLAccounts As System.Windows.Forms.CheckBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents pnlWizSetupCon As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblTransfer23 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer22 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer21 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer19 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer04 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer03 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer20 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer18 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer17 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer16 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer15 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer14 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer13 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer12 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer11 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer10 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer09 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer08 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer07 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer06 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer05 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer02 As System.Windows.Forms.Label
+    Friend WithEvents lblTransfer01 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents lblTransferNotDone As System.Windows.Forms.Label
+    Friend WithEvents txtDataSourceName As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents pnlWizCreateProjects As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents flxProjects As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents Panel32 As System.Windows.Forms.Panel
+End Class
+End Namespace

@@ -1,0 +1,71 @@
+Namespace NorreLio.RalleNix
+Partial Class frmInvItem
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtDescription As System.Windows.Forms.TextBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tpgSummary As System.Windows.Forms.TabPage
+    Friend WithEvents tpgBOM As System.Windows.Forms.TabPage
+    Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents optItem As System.Windows.Forms.RadioButton
+    Friend WithEvents optService As System.Windows.Forms.RadioButton
+    Friend WithEvents gbxItemControl As System.Windows.Forms.GroupBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents nudBOMQty As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents gbxUnits As System.Windows.Forms.GroupBox
+    Friend WithEvents txtStockUnits As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents nudBuyToStock As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtBuyUnits As System.Windows.Forms.TextBox
+    Friend WithEvents gbxBOM As System.Windows.Forms.GroupBox
+    Friend WithEvents cboInvSets As System.Windows.Forms.ComboBox
+    Friend WithEvents cboServSets As System.Windows.Forms.ComboBox
+    Friend WithEvents cboBuyoutSets As System.Windows.Forms.ComboBox
+    Friend WithEvents gbxLinkedSet As System.Windows.Forms.GroupBox
+    Friend WithEvents tpgAddInfo As System.Windows.Forms.TabPage
+    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
+    Friend WithEvents cboCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents tpgStatistics As System.Windows.Forms.TabPage
+    Friend WithEvents lblLastPaidPrice As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lblDateLastPurchase As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lblDateLastSale As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents tlp1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblDateLastUpdated As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents tlp2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents lblQty As System.Windows.Forms.Label
+    Friend WithEvents lblValue As System.Windows.Forms.Label
+    Friend WithEvents lblTrans As System.Windows.Forms.Label
+    Friend WithEvents lblCOGS As System.Windows.Forms.Label
+    Friend WithEvents lblTransLY As System.Windows.Forms.Label
+    Friend WithEvents lblCOGSLY As System.Windows.Forms.Label
+    Friend WithEvents lblValueLY As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lblQtyLY As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents tpgTaxes As System.Windows.Forms.TabPage
+    Friend WithEvents tpgOptional As System.Windows.Forms.TabPage
+    Friend WithEvents cmdRemove As System.Windows.Forms.Button
+    Friend WithEvents cmdAddTax As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lstExempt As System.Windows.Forms.ListBox
+End Class
+End Namespace

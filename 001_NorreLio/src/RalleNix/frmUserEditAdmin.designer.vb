@@ -1,0 +1,73 @@
+Namespace NorreLio.RalleNix
+Partial Class frmUserEditAdmin
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents txtPO As System.Windows.Forms.TextBox
+	Friend WithEvents txtPI As System.Windows.Forms.TextBox
+	Friend WithEvents txtQU As System.Windows.Forms.TextBox
+	Friend WithEvents txtSO As System.Windows.Forms.TextBox
+	Friend WithEvents txtIN As System.Windows.Forms.TextBox
+	Friend WithEvents txtCN As System.Windows.Forms.TextBox
+	Friend WithEvents txtRC As System.Windows.Forms.TextBox
+	Friend WithEvents txtQS As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
+	Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage9 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+	Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+	Friend WithEvents txtTK As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtSH As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+	Friend WithEvents imgStatus As System.Windows.Forms.ImageList
+	Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+	Friend WithEvents txtCR As System.Windows.Forms.TextBox
+        Friend WithEvents Label17 As System.Windows.Forms.Label
+	Friend WithEvents ListView1 As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents lvwBI As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents TabControl3 As System.Windows.Forms.TabControl
+	Friend WithEvents TabPage12 As System.Windows.Forms.TabPage
+	Friend WithEvents TabPage13 As System.Windows.Forms.TabPage
+	Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtCell As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage11 As System.Windows.Forms.TabPage
+	Friend WithEvents lvwReports As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader9 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents ColumnHeader10 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents txtRFQ As System.Windows.Forms.TextBox
+        Friend WithEvents Label18 As System.Windows.Forms.Label
+	Friend WithEvents TabPage14 As System.Windows.Forms.TabPage
+	Friend WithEvents lvwDashboards As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader11 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents ColumnHeader12 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents gbxARDefDept As System.Windows.Forms.GroupBox
+    Friend WithEvents cboARDefDept As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboLocation As System.Windows.Forms.ComboBox
+    Friend WithEvents gbxDefSP As System.Windows.Forms.GroupBox
+    Friend WithEvents cboSalesPerson As System.Windows.Forms.ComboBox
+    Friend WithEvents gbxAPDefDept As System.Windows.Forms.GroupBox
+    Friend WithEvents cboAPDefDept As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDA As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+		Friend WithEvents txtGRV As System.Windows.Forms.TextBox
+		Friend WithEvents Label13 As System.Windows.Forms.Label
+	Friend WithEvents TabPage15 As System.Windows.Forms.TabPage
+		Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+		Friend WithEvents txtWO As System.Windows.Forms.TextBox
+		Friend WithEvents txtJB As System.Windows.Forms.TextBox
+		Friend WithEvents Label32 As System.Windows.Forms.Label
+		Friend WithEvents Label33 As System.Windows.Forms.Label
+		Friend WithEvents txtWP As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+End Class
+End Namespace

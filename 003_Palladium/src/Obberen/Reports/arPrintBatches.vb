@@ -1,0 +1,13 @@
+Namespace Obberen.Reports
+Public Class arPrintBatches
+
+    ''' <summary>
+    ''' InitializeComponent must run first; it binds rows to DsPrintBatches1's tblBatch table.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+End Class
+
+End Namespace

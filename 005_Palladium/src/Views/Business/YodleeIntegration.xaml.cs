@@ -1,0 +1,12 @@
+namespace Palladium.Views.Business
+{
+    /// <summary>
+    /// Holds no state or behaviour.
+    /// </summary>
+    public class YodleeIntegration
+    {
+        public YodleeIntegration()
+        {
+        }
+    }
+}

@@ -1,0 +1,45 @@
+using DevExpress.Xpf.Core;
+using DevExpress.Mvvm.Native;
+using Palladium.Common.Helpers;
+using Palladium.CustomControls.Components;
+using Palladium.ViewModels;
+using Palladium.ViewModels.Workshop;
+using Palladium.Common.Materialized;
+using PallComLibTx.Businesslogic.Transaction;
+using PallComLibTx.Common.Materialized.Interface;
+using DevExpress.XtraPrinting;
+using DevExpress.Xpf.Bars;
+using DevExpress.Xpf.Grid;
+using Palladium.ViewModels.Accounting;
+using DevExpress.Xpf.Editors;
+using DevExpress.Xpf.Editors.Settings;
+using Palladium.CustomControls;
+using Palladium.Entities.Report;
+using PallComLibTx.Businesslogic.Accounting;
+using Palladium.Views.Accounting;
+using DevExpress.Xpf.Dialogs;
+using Palladium.Common;
+using Palladium.CustomControls.Interface;
+
+namespace Palladium.Views.Workshop
+{
+    public partial class ProcessJob : ViewBase
+    {
+        /// <summary>
+        /// Code-behind for the Process Job screen; the inventory, labour, buyout and ledger tabs
+        /// come from the XAML, and only the Home buttons are handled here.
+        /// </summary>
+        public ProcessJob()
+        {
+            InitializeComponent();
+        }
+
+        /// <summary>
+        /// Shared by the top and bottom Home buttons, so a change here applies to both.
+        /// </summary>
+        private void btnHomeClick_ItemClick(object sender, ItemClickEventArgs e)
+        {
+            CommonFunctions.SetToHome(this);
+        }
+    }
+}

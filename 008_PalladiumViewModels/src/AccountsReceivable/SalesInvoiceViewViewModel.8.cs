@@ -1,0 +1,1260 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Data;
+using System.Linq;
+using System.Windows;
+using System.Windows.Controls;
+using System.Windows.Forms;
+using Palladium.Common;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository;
+using Palladium.Entities;
+using Palladium.Entities.AccountsReceivable;
+using Palladium.Entities.CommonEntity;
+using NorreLio.Palladium.Common;
+
+namespace Palladium.ViewModels.AccountsReceivable
+{
+    public partial class SalesInvoiceViewViewModel : BaseViewModel, IDataErrorInfo
+    {
+        // method accessible thru binding
+        public async void OpenDocument()
+        {
+            // Only Sale and CreditPickup documents open the sales document picker. Other types do
+            // nothing.
+            if (_transactionType == ARSalesType.Sale || _transactionType == ARSalesType.CreditPickup)
+            {
+                // A normal open clears the form before the picker is shown. Conversion clears it
+                // only after a document is picked, so cancelling conversion leaves the current
+                // form untouched.
+                if (!IsLaunchConvertDeliveryAdvice)
+                {
+                    //-->Make sure a undeleted [Blank] recordis loaded here before launching open form
+                    if (!await ClearForm(ignorePrompt: false))
+                    {
+                        return;
+                    }
+                }
+
+                //-->Hook up to Sales Doc Picker module
+                if (this.EventOpenSalesDocPickerForm != null)
+                {
+                    var entity = new SalesDocPickerViewModel(SalesDocPickerTypeToFind.Sales, PickerStartDate, PickerEndDate, true, true, false, "", this.IsSPLineLevel, "", "", false, false);
+
+                    if (IsLaunchConvertDeliveryAdvice)
+                    {
+                        CustName = entity.PickedCustName;
+                    }
+
+                    // A false result means the picker was cancelled. The conversion flag is reset
+                    // so the next open behaves normally.
+                    if (!this.EventOpenSalesDocPickerForm(entity))
+                    {
+                        this.IsLaunchConvertDeliveryAdvice = false;
+                        return;
+                    }
+
+                    //-->Make sure a undeleted [Blank] record is loaded here before launching open form
+                    if (IsLaunchConvertDeliveryAdvice)
+                    {                        
+                        if (!await ClearForm(ignorePrompt: false))
+                        {
+                            return;
+                        }
+                    }
+
+                    // A single picked number loads one delivery advice. Otherwise the checked
+                    // documents are loaded together as a quoted, comma separated list.
+                    if (PickedDocumentNumber.Length > 0)
+                    {
+                        this.LoadDAForConversion(PickedDocumentNumber);
+                        // Delivery cost lines are taken out of the grid into _deliveryCostList, so
+                        // CalculateDeliveryCost reuses them and does not re-read the rates.
+                        _deliveryCostList = CommonFunctions.RemoveDeliveryCostLines(SalesEntities.ToList()).ToList();
+                        if (this.SalesEntities != null)
+                        {
+                            try
+                            {
+                                CalcTotals();
+                            }
+                            catch
+                            {
+                            }
+                        }
+                    }
+                    else
+                    {
+                        var multipleSOs = string.Empty;
+                        foreach (var SO in SalesDocumentChkList)
+                        {
+                            if (multipleSOs.Length == 0)
+                            {
+                                multipleSOs = "'" + SO.JournalDate + "'";
+                            }
+                            else
+                            {
+                                multipleSOs += ",'" + SO.JournalDate + "'";
+                            }
+                        }
+                        // This flag stops buyout edits from overwriting the part number and stops
+                        // the audit count from going up.
+                        _isMultipleDeliveryAdvice = true;
+                        this.LoadMultipleDAsForConversion(multipleSOs);
+                        _deliveryCostList = CommonFunctions.RemoveDeliveryCostLines(SalesEntities.ToList()).ToList();
+                        if (this.SalesEntities != null)
+                        {
+                            try
+                            {
+                                CalcTotals();
+                            }
+                            catch
+                            {
+                            }
+                        }
+                    }
+
+                    if (GridContainsBuyout() && IsRecordEnabled == true)
+                    {
+                        IsBuyoutCostEnabled = true;
+                        _isBuyoutItemSelected = true;
+                    }
+                    else
+                    {
+                        _isBuyoutItemSelected = false;
+                    }
+                    IsReferenceReadOnly = false;
+                }
+            }
+        }
+
+        public bool GridContainsBuyout()
+        {
+            bool buyout = false;
+            // Also counts the buyout lines into _buyoutItemSelected as a side effect. The count
+            // restarts at zero on every call.
+            _buyoutItemSelected = 0;
+            if (SalesEntities != null)
+            {   
+                if (SalesEntities.Count > 0)
+                {
+                    foreach (var item in SalesEntities)
+                    {
+                        if (item.Type == (int)SalesTransType.Buyout)
+                        {
+                            buyout = true;
+                            _buyoutItemSelected++;
+                        }
+                    }
+                }
+            }
+            return buyout;
+        }
+
+        // method accessible thru binding
+        async public void PickInventoryItem(int row, string fieldName, string searchText = "")
+        {
+            //-->Hook up to Inventory Picker module; Populate values to Grid rows
+            if (this.EventOpenInventoryPickerForm != null)
+            {
+                var entity = new InventoryPickerViewModel(_documentDate, (int)InvSearchType.Inventory, _searchChoice, true, false, false, true, false, searchText, _miscTradeDiscount, Settings.mTradeDiscount.lngMThruster, false, false, false, false, false, false, _customerNumber);
+                this.EventOpenInventoryPickerForm(entity);
+
+                this.PopulateResultsToGrid(row, fieldName, entity);
+            }
+        }
+        
+        public void CellValueChanged()
+        { 
+            //-->Retrieve the current cell index on the column, then
+            //-->trigger the cell after edit event that will perform necessary updates
+            //   and validations
+            if (this.EventGetIndexOfCell != null)
+            {
+                this.EventGetIndexOfCell();
+            }
+
+            this.GridAfterEdit(this.FieldName, SelectedRowIndex);
+        }
+
+        // method accessible thru binding
+        public void OpenAccountBalance()
+        {
+            if (this.EventOpenAccountBalance != null)
+            {
+                this.EventOpenAccountBalance(CustName);
+            }
+        }
+
+        // method accessible thru binding
+        public void OpenOrders()
+        {
+            if (this.EventOpenOrders != null)
+            {
+                this.EventOpenOrders(CustName);
+            }
+        }
+
+        // method accessible thru binding
+        public void OpenQuotes()
+        {
+            if (this.EventOpenQuotes != null)
+            {
+                this.EventOpenQuotes(CustName);
+            }
+        }
+
+        // method accessible thru binding
+        public void OpenAvailableCredit()
+        {
+            if (this.EventOpenAvailableCredit != null)
+            {
+                var creditInfoComputed = new CreditInfoViewModel();
+                creditInfoComputed.LoadCreditInfo(CreditInfoModuleType.SalesControl, CustName, HelperClasses.CommonProperties.oCurrencyFormat.FormatNumberToCurrency(_creditLimitAmount, CustomerCurrencyCode), AccountBalanceText, OpenOrdersText, CreditAvailableText, _isTemporaryLimitSet, _creditLimitExpiryDate);
+
+                this.EventOpenAvailableCredit(creditInfoComputed);
+            }
+        }
+
+        // method accessible thru binding
+        async public void DocDateChanged()
+        {
+            if (this.IsPosted == true)
+            {
+                return;
+            }
+
+            try
+            {                
+                MinRequiredDate = Settings.mSysVariables.dteEarliestAllowed;
+                // The required date defaults to the document date plus the ReqRec days from the
+                // default options.
+                RequiredDatePicker = DocumentDate.AddDays(_defaultOptions.ReqRec);
+
+                string itemNumber;
+                decimal lineAmount;
+                if (SalesEntities != null)
+                {
+                    for (int row = 0; row < SalesEntities.Count; row++)
+                    {
+                        // Only lines with a part number and no line number yet are repriced.
+                        if (SalesEntities.ElementAt(row).LineNumber == 0 && !string.IsNullOrEmpty(SalesEntities.ElementAt(row).Number))
+                        {
+                            itemNumber = SalesEntities.ElementAt(row).Number;
+                            try
+                            {
+                                lineAmount = await GetPricebyDocDate(itemNumber, Convert.ToString(this.DocumentDate), this._customerPriceList);
+                                // A zero price from the lookup keeps the existing price. A failed
+                                // lookup sets the price to zero.
+                                if (lineAmount != 0.0m)
+                                {
+                                    SalesEntities.ElementAt(row).Price = lineAmount;
+                                }
+                            }
+                            catch
+                            {
+                                SalesEntities.ElementAt(row).Price = 0;
+                            }
+                            
+                            if (_transactionType == ARSalesType.CreditPickup || _transactionType == ARSalesType.CreditReturn)
+                            {
+                                // Credit types store the amount as a negative, so a price of 25
+                                // gives an amount of -25.
+                                SalesEntities.ElementAt(row).Amount = SalesEntities.ElementAt(row).Price * -1;
+                            }
+                            else
+                            {
+                                SalesEntities.ElementAt(row).Amount = SalesEntities.ElementAt(row).Price;
+                            }
+                            GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), row);
+                        }
+                    }
+                }
+
+                if (IsSalesFreeHandQuotes == false)
+                {
+                    //-->Read customer's Contract Pricing
+                    //   then update Item Price(s) on existing grid
+                    var contractPrices = await this._commonAccessDB.GetContractPrice(_contractPricing, DocumentDate);
+                    this._contractPriceList = new List<ContractPriceEntity>(contractPrices);
+                    this.CalcContractPricing();
+                }
+
+                //-->Read Trade Discount Matrix; Applicable only if Matrix code is used and available 
+                if (_isMatrixType)
+                {
+                    var tradeDiscounts = await this._commonAccessDB.GetTradeDiscounts(_matrixType, DocumentDate);
+                    _tradeDiscountList = new List<TradeDiscountsEntity>(tradeDiscounts);
+                }
+       
+            }
+            catch
+            {
+                //---Do nothing---
+            }
+            finally
+            {
+                // Totals are recalculated even when a lookup above throws.
+                CalcTotals();
+            }
+        }
+        
+        // method accessible thru binding
+        public void PrintData()
+        {
+
+        }
+
+        // method accessible thru binding
+        public void PreviewData()
+        {
+
+        }
+
+        // method accessible thru binding
+        public void Email()
+        {
+
+        }
+
+        async private void CalculateDeliveryCost()
+        {
+            if (this.IsDeliveryMethodVisible && this.SelectedDeliveryMethod != null)
+            {
+                DisplayDeliveryMethodRateServicesAndBillingEntity delMethodEntityTemp = new DisplayDeliveryMethodRateServicesAndBillingEntity();                
+                decimal deliveryCost = new decimal();
+                DeliveryCostsViewModel deliveryCostsViewModel = new DeliveryCostsViewModel();
+                IEnumerable<InvEntity> invPalletData = await _salesDB.GetPallet();
+                // Sums the Qty of lines whose part is flagged as a pallet in the pallet data.
+                var palletItems = SalesEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number && i.IsPallet == true)).Sum(s => s.Qty);
+                // Counts units only for parts present in the pallet data, whether or not they are
+                // flagged IsPallet.
+                var totalOrdersUnits = SalesEntities.Where(s => invPalletData.Any(i => i.PartNumber == s.Number)).Sum(s => s.Qty);
+                var distance = await _salesDB.GetDistance(CustName, SelectedDeliveryMethod);                
+
+                // A list already held, from a conversion or an earlier edit, is reused as is and
+                // the rates are not re-read.
+                if (_deliveryCostList == null || _deliveryCostList.Count == 0)
+                {
+                    try
+                    { 
+                        var deliveryCostList = new List<DisplayDeliveryMethodRateServicesAndBillingEntity>(await _salesDB.GetDeliveryMethodRateBilling(SelectedDeliveryMethod));
+                        if (deliveryCostList != null)
+                        {
+                            deliveryCostsViewModel.DeliveryCostList = new ObservableCollection<DeliveryCostsEntity>();
+
+                            foreach (var delMethodEntityCurrent in deliveryCostList)
+                            {
+                                try
+                                {
+                                    // A change of group flushes the previous group before the
+                                    // current row is folded in. The first iteration has an empty
+                                    // PartNumber on the blank temp entity, so nothing is emitted
+                                    // for it.
+                                    if (delMethodEntityTemp.PartNumber != delMethodEntityCurrent.PartNumber || delMethodEntityTemp.BillingMethods != delMethodEntityCurrent.BillingMethods
+                                       || delMethodEntityTemp.MinCharge != delMethodEntityCurrent.MinCharge || delMethodEntityTemp.TaxCode != delMethodEntityCurrent.TaxCode)
+                                    {
+                                        if (!string.IsNullOrEmpty(delMethodEntityTemp.PartNumber))
+                                        {                                        
+                                            deliveryCostsViewModel.DeliveryCostList.Add(new DeliveryCostsEntity()
+                                            {
+                                                IsInclude = true,
+                                                PartNumber = delMethodEntityTemp.PartNumber,
+                                                PartDescription = delMethodEntityTemp.Description,
+                                                BillingMethod = delMethodEntityTemp.BillingMethods,
+                                                DeliveryCost = deliveryCost > delMethodEntityTemp.MinCharge ? deliveryCost : delMethodEntityTemp.MinCharge,
+                                                TaxCode = delMethodEntityTemp.TaxCode
+                                            });
+                                        }
+
+                                        //--> Reset the delivery cost
+                                        deliveryCost = new decimal();
+                                    }
+
+                                    // The current row becomes the group being accumulated, so the
+                                    // switch below adds to the group it belongs to.
+                                    delMethodEntityTemp = delMethodEntityCurrent;
+                                    switch ((DeliveryCostBillingMethodEnum)delMethodEntityTemp.BillingMethods)
+                                    {
+                                        case DeliveryCostBillingMethodEnum.Flat:
+                                            deliveryCost += delMethodEntityTemp.Amount;
+                                            break;
+                                        case DeliveryCostBillingMethodEnum.Weight:
+                                            // The From and To bounds are inclusive on both ends. A
+                                            // value equal to a boundary shared by two tiers
+                                            // matches both and adds both amounts.
+                                            if (Weight >= delMethodEntityTemp.From && Weight <= delMethodEntityTemp.To)
+                                            {
+                                                // A Flat rate adds Amount once. A PerUnit rate
+                                                // multiplies Amount by the measure, so 0.5 per unit
+                                                // at Weight 40 adds 20. Any other rate type adds
+                                                // nothing.
+                                                deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * Weight : 0;
+                                            }                                                
+                                            break;
+                                        case DeliveryCostBillingMethodEnum.Volume:
+                                            if (Volumetric >= delMethodEntityTemp.From && Volumetric <= delMethodEntityTemp.To)
+                                            {
+                                                deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                 delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * Volumetric : 0;
+                                            }                                               
+                                            break;
+                                        case DeliveryCostBillingMethodEnum.GreaterofVolumeWeight:
+                                            // The larger of Volumetric and Weight picks which
+                                            // measure is tested and charged. A tie uses
+                                            // Volumetric.
+                                            if (Volumetric >= Weight)
+                                            {
+                                                if (Volumetric >= delMethodEntityTemp.From && Volumetric <= delMethodEntityTemp.To)
+                                                {
+                                                    deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                    delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * Volumetric : 0;
+                                                }
+                                            }
+                                            else
+                                            {
+                                                if (Weight >= delMethodEntityTemp.From && Weight <= delMethodEntityTemp.To)
+                                                {
+                                                    deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                    delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * Weight : 0;
+                                                }
+                                            }                                               
+                                            break;
+                                        case DeliveryCostBillingMethodEnum.NoofItems:
+                                            if (totalOrdersUnits >= delMethodEntityTemp.From && totalOrdersUnits <= delMethodEntityTemp.To)
+                                            {
+                                                deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                    delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * totalOrdersUnits : 0;
+                                            }                                                
+                                            break;
+                                        case DeliveryCostBillingMethodEnum.Distance:
+                                            if (distance >= delMethodEntityTemp.From && distance <= delMethodEntityTemp.To)
+                                            {
+                                                deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                    delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * distance : 0;
+                                            }                                                
+                                            break;
+                                        case DeliveryCostBillingMethodEnum.NoofPallet:
+                                            // With no pallet units on the order, no pallet tier
+                                            // applies, even one whose From is 0.
+                                            if (palletItems != 0 && (palletItems >= delMethodEntityTemp.From && palletItems <= delMethodEntityTemp.To))
+                                            {
+                                                deliveryCost += delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.Flat ? delMethodEntityTemp.Amount :
+                                                delMethodEntityTemp.DeliveryRateType == (int)DeliveryCostTypeEnum.PerUnit ? delMethodEntityTemp.Amount * palletItems : 0;
+                                            }                                                
+                                            break;
+                                    }
+                                }
+                                catch (Exception)
+                                {
+
+                                }
+                            }
+                        }
+                        // The last group has no following change to flush it, so it is emitted
+                        // here after the loop.
+                        if (!string.IsNullOrEmpty(delMethodEntityTemp.PartNumber))
+                        {
+                            deliveryCostsViewModel.DeliveryCostList.Add(new DeliveryCostsEntity()
+                            {
+                                IsInclude = true,
+                                PartNumber = delMethodEntityTemp.PartNumber,
+                                PartDescription = delMethodEntityTemp.Description,
+                                BillingMethod = delMethodEntityTemp.BillingMethods,
+                                DeliveryCost = deliveryCost > delMethodEntityTemp.MinCharge ? deliveryCost : delMethodEntityTemp.MinCharge,
+                                TaxCode = delMethodEntityTemp.TaxCode
+                            });
+                        }
+                    }
+                    catch (Exception)
+                    {
+                    }                    
+                }
+                else
+                {
+                    // The modal edits a copy of the list, so cancelling leaves _deliveryCostList
+                    // as it was.
+                    deliveryCostsViewModel.DeliveryCostList = new ObservableCollection<DeliveryCostsEntity>(_deliveryCostList);
+                }
+
+                try
+                {
+                    //--> Enable/disable the data in modal form
+                    deliveryCostsViewModel.IsEnableData = IsRecordEnabled;
+                    //--> Call the method to launch the delivery cost modal form and wait for the result            
+                    if (this.EventOpenDeliveryCostForm(deliveryCostsViewModel))
+                    {
+                        //--> store the new list values to class object so that cost will be reassigned when user back to header tab at any stage                        
+                        _deliveryCostList = deliveryCostsViewModel.DeliveryCostList.ToList();
+                    }
+                }
+                catch (Exception)
+                {
+
+                }
+                CalcTotals();
+            }
+        }        
+        
+        public void BuyoutCost()
+        {
+            try
+            {
+                BuyoutCostList = new List<BuyoutCostEntity>();
+                
+                if (SalesEntities == null || SalesEntities.Count == 0)
+                {
+                    return;
+                }
+
+
+                // The last grid line is skipped as the blank entry row.
+                var buyOutItems = SalesEntities.Take(SalesEntities.Count - 1).Where(s => s.Type == (int)SalesTransType.Buyout);
+
+                foreach (var item in buyOutItems)
+                {
+                    BuyoutCostList.Add(new BuyoutCostEntity()
+                    {
+                        Index = item.LineNumber,
+                        PartNumber = item.Number,
+                        Description = item.Description,
+                        Quantity = item.Qty,
+                        Cost = item.Cost,
+                        ExtendedCost = item.Qty * item.Cost
+                    });
+                }
+
+                if (OpenBuyoutCost())
+                {
+                    foreach (var item in BuyoutCostList)
+                    {
+                        // Lines are matched back by LineNumber stored as Index. No match gives
+                        // null and throws, which the catch below reports.
+                        SalesEntity line = buyOutItems.Where(b => b.LineNumber == item.Index).FirstOrDefault();
+                        line.Description = item.Description;
+                        line.Qty = item.Quantity;
+                        line.Cost = item.Cost;
+                        line.MarginPercentage = GetLineMarginPercentage(item.Index);
+
+                        // This passes the position in BuyoutCostList, not the grid row. The two
+                        // agree only when buyout lines lead the grid.
+                        GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), BuyoutCostList.IndexOf(item));
+                    }
+                    
+                    //--> Calc Header Margin
+                    TotalMarginPercentage = CommonFunctions.CalcMarginTotals(SalesEntities.ToList(), TaxCodes, ExchangeValue);
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
+        }
+
+        async public void GetWarehouseDetails(int row)
+        {
+            if (row < 0)
+            {
+                return;
+            }
+            //Choose the current ItemNumber and Warehouse and pass the details.
+            string itemNumber = SalesEntities.ElementAt(row).Number;
+            string warehouse = SalesEntities.ElementAt(row).Location;
+            if (string.IsNullOrEmpty(warehouse) || string.IsNullOrEmpty(itemNumber))
+            {
+                return;
+            }
+            _getWarehouseDetails = await _commonAccessDB.GetWarehouseDetails(itemNumber, warehouse);
+            WarehouseInfo = _getWarehouseDetails != null
+                ? string.Format(Palladium.Common.Shared.SystemVariables.WarehouseInformation, SalesEntities.ElementAt(row).Location, _getWarehouseDetails.Available, _getWarehouseDetails.Alloc,
+                _getWarehouseDetails.OnHand, _getWarehouseDetails.OnOrder, _getWarehouseDetails.TransferOrder, _getWarehouseDetails.GoodsInTransit) : string.Empty;
+        }
+
+        async public void PopulateResultsToGrid(int row, string fieldName, InventoryPickerViewModel inventoryPickerViewModel)
+        {
+            int count = 0;
+            decimal quantity = 1;
+            AutoSearch = string.Empty;
+           
+            foreach (var item in inventoryPickerViewModel.PickedInventoryList)
+            {
+                // The fetched entity is immediately replaced by a fresh SalesEntity, so the
+                // IsSerialDimension test below always sees a new entity's value.
+                SalesEntity entity = SalesEntities.ElementAt(row + count);
+                entity = new SalesEntity();
+
+                SalesEntities.ElementAt(row + count).Number = item.PartNumber;
+                SalesEntities.ElementAt(row + count).Description = item.Description;
+                IsGridEntered = true;
+                
+                // This is the picker's default sale quantity. Credit types negate it below, and
+                // zero falls back to plus or minus 1.
+                quantity = item.DefSaleQty;
+                this._quantityUpsell = quantity;
+                GridAfterEdit(fieldName, row + count, isBypassDimensionInvoke: true);
+
+                if (!string.IsNullOrEmpty(SalesEntities.ElementAt(row + count).Number) && entity.IsSerialDimension != true)
+                {
+                    if (_transactionType == ARSalesType.CreditReturn || _transactionType == ARSalesType.CreditPickup)
+                    {
+                        if (quantity > 0)
+                        {
+                            quantity *= -1;
+                        }
+                    }
+
+                    if (quantity == 0.0m)
+                    {
+                        if (_transactionType == ARSalesType.CreditReturn || _transactionType == ARSalesType.CreditPickup)
+                        {
+                            quantity = -1;
+                        }
+                        else
+                        {
+                            quantity = 1;
+                        }
+                    }
+
+                    // Assignment of serial or lot numbers is cancelled only for a single unit,
+                    // whether 1 or -1. Otherwise the flag set by the serial or lot dialog decides.
+                    bool isCancelAssign = ((quantity < 0 ? quantity * -1 : quantity) == 1 ? true : false);
+
+                    try
+                    {
+                        // The dimension profile and Type are read from the starting row, not from
+                        // row + count, for every picked item.
+                        var dimensionProfile = _salesEntities.ElementAt(row).DimensionProfile;                       
+                        if (await _salesDB.GetDimensionProfile(dimensionProfile))
+                        {
+                            LoadDimensions(row);
+                        }
+                        else
+                        {
+                            if (this.SalesEntities.ElementAt(row).Type != (int)SalesTransType.Buyout)
+                            {
+                                SalesEntities.ElementAt(row + count).Qty = quantity;
+                            }
+                        }                        
+                    }
+                    catch (Exception ex)
+                    {
+                        if (this.SalesEntities.ElementAt(row).Type != (int)SalesTransType.Buyout)
+                        {
+                            SalesEntities.ElementAt(row + count).Qty = quantity;
+                        }
+                        ErrorDialog.ShowDialog(ex);
+                    }
+
+                    if (isCancelAssign == false)
+                    {
+                        isCancelAssign = this._isSNLotCancelled;
+                    }
+
+                    // The quantity edit bypasses the sales order availability check, which would
+                    // otherwise reset Qty on linked credit returns.
+                    GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), row + count, isCancelAssign, isIgnoreSOItemAvail: true);
+
+                    // The offset only advances when a part number was set, so the next picked item
+                    // writes to the next row.
+                    if (!string.IsNullOrEmpty(SalesEntities.ElementAt(row + count).Number))
+                    {
+                        count++;
+                    }
+                    
+                    //--> Remove Empty Rows
+                    int itemsCount = this.SalesEntities.Count;
+                    // Walks backwards so removals do not shift indexes still to be visited. Every
+                    // blank row is removed, including the trailing entry row.
+                    for (int i = itemsCount - 1; i >= 0; i--)
+                    {
+                        if (string.IsNullOrEmpty(this.SalesEntities.ElementAt(i).Number))
+                        {
+                            this.SalesEntities.Remove(this.SalesEntities.ElementAt(i));    
+                        }                        
+                    }
+
+                    _isSNLotCancelled = false;
+
+                    if (_isBuyoutItemSelected)
+                    {
+                        EnableDisableBOCostBtn();
+                        _isBuyoutItemSelected = false;
+                    }
+                }
+            }
+        }
+
+        public bool AllowSerialLotRowChange(int row)
+        {
+            if (this.SalesEntities.ElementAt(row).IsInventorySerial == false)
+            {
+                //-->not a serial item, allow adj
+                return true;
+            }
+
+            if (this.IsAdjustingInv == false)
+            {
+                //-->no adj, allow change
+                return true;
+            }
+
+            //-->Disallow above case with adj rec, allow otherwise
+            try
+            {
+                var userData = this.SalesEntities.ElementAt(row).UserData;
+                if (userData != null)
+                {
+                    foreach (var item in userData)
+                    {
+                        // A serial record with type 0 and a last document already set blocks the
+                        // change. The exception exists only to route the message through
+                        // ErrorDialog.
+                        if ((item.SerialLotType == 0) && (item.LastDoc.Length > 0))
+                        {
+                            throw new InvalidUserOperationException(ExceptionMessage.SerialItemNotChangedMesssage);
+                        }
+                    }
+                }
+                return true;
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+                return false;
+            }
+        }
+        
+        // method accessible thru binding
+        async public void GridAfterEdit(string fieldName, int row, bool isCancelAssign = false, bool isSerialLot = false, bool isLineDiscOveride = false, bool isIgnoreManualTax = false, bool isBypassDimensionInvoke = false, bool isBypassMarginAuth = false, bool isBypassContractPricing = false, bool isIgnoreSOItemAvail = false)
+        {
+            // This is set before the row check, so even a negative row updates IsPriceEdited. It
+            // is true only for a manual Price edit outside delivery advice conversion, pricing
+            // edit or matrix authentication.
+            IsPriceEdited = !IsLaunchConvertDeliveryAdvice == true && !_isPricingEdit && !this._isMatrixAuthenticationRequired && fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Price);            
+            
+            if (row < 0)
+            {
+                return;
+            }
+
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number))
+            {
+                this._salesEntities.ElementAt(row).AllocateInv = this.IsAllocateSOitems;
+            }
+
+            //For buyout items, assigning a blank line for data entry in the line above.            
+            if ((fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Description) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Cost) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.GrossPrice) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.NetPrice) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.SOMarginPercentage))
+                 && this._salesEntities.ElementAt(row).IsBuyout == true && !this._isRecordFromDB)
+            {
+                SalesEntity entity = this._salesEntities.ElementAt(row);
+
+                // From here on the edit is treated as a Number edit.
+                fieldName = EnumHelper.GetDescriptionAttribute(SalesFieldName.Number);
+                if (!_isMultipleDeliveryAdvice)
+                {
+                    SalesEntities.ElementAt(row).Number = Palladium.Common.Shared.SystemVariables.BUYOUT;
+                }
+                
+                //-->Add a blank entity for next row
+                this._salesEntities.Add(new SalesEntity());
+                
+                //-->if no row below, enable it to signal user to enter
+                if ((row + 1) == this._salesEntities.Count)
+                {
+                    this._salesEntities.ElementAt(row + 1).IsRowReadOnly = false;
+                }
+
+                //-->ensure the code that is evoked by the attempted deletion below
+                //   is ignored
+                this._isGridEntered = true;
+
+                //-->copy the buyout line entity
+                SalesEntity entityClone = CommonFunctions.GetClone(entity);
+
+                //-->delete the buyout line
+                this._salesEntities.Remove(entity);
+
+                //-->insert the cloned entity as last line
+                this.SalesEntities.Insert(SalesEntities.Count() - 1, entityClone);
+
+                //-->refresh grid
+                NotifyPropertyChanged(SalesFieldName.SalesEntities);                               
+
+                //-->From SetDataGridBinding                
+                this._isCanEditPrice = false;
+                // The early return below skips the rest of the edit processing for this line.
+                hasSetBuyoutCost = true;
+
+                CalcTotals();
+
+                // The buyout cost form opens once per view model instance, not on every buyout
+                // edit.
+                if (!this.hasCalledBuyoutForm)
+                {
+                    this.hasCalledBuyoutForm = true;
+                    BuyoutCost();
+                }
+
+                return;
+            }
+
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Location))
+            {                
+                RetrieveWarehouseAddress(row);
+                GetWarehouseDetails(row);
+            }
+
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Amount))
+            {
+                //Even if the number is Zero, proceed with the validation
+                GetLinePostingAccount(row);
+            }
+
+            if (!IsSalesFreeHandQuotes && _transactionType != ARSalesType.DeliveryAdvice)
+            {
+                if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty)
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.GrossPrice)
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Tax)
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.SOMarginPercentage))
+                {
+                    if (fieldName != EnumHelper.GetDescriptionAttribute(SalesFieldName.SOMarginPercentage))
+                    {
+                        // Quantity, gross price and tax edits clear the entered margin so contract
+                        // pricing recomputes from price. A margin edit keeps its own value.
+                        this._salesEntities.ElementAt(row).SOMarginPercentage = null;
+                    }
+
+                    if (this._isContractLoaded
+                        && !string.IsNullOrEmpty(this._salesEntities.ElementAt(row).Number))
+                    {
+                        this.CalcContractPricing(row, isBypassMarginAuth);
+                    }
+                }                
+            }
+            
+
+            bool isFieldNotTax = fieldName != EnumHelper.GetDescriptionAttribute(SalesFieldName.Tax);
+
+            #region For serial item with correct qty format, since TheQty and its Price value is validated earlier in this cycle, do the following... 
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty) && SalesEntities.ElementAt(row).SerialValid == true)
+            {
+                //-->Validate for existing serial item in query on grid
+                if (SalesEntities.ElementAt(row).UserData != null && SalesEntities.ElementAt(row).Qty > 0)
+                {
+                    // Only the first serial record's NeededQty is compared and carried forward.
+                    var qty = this.SalesEntities.ElementAt(row).UserData.FirstOrDefault().NeededQty;
+                    if (SalesEntities.ElementAt(row).Qty > qty && IsSerialInvalid(row) == true)
+                    {
+                        //---update needed qty---
+                        SerialNumberEntity serial = SalesEntities.ElementAt(row).UserData.FirstOrDefault();
+                        // The list is rebuilt with only the first serial record, so any other
+                        // records on the line are dropped.
+                        this.SalesEntities.ElementAt(row).UserData = new List<SerialNumberEntity>();
+                        serial.NeededQty = this.SalesEntities.ElementAt(row).Qty;
+                        this.SalesEntities.ElementAt(row).UserData.Add(serial);
+                    }
+                }         
+            }
+            #endregion
+
+
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Price))
+            {
+                if (this.SalesEntities.ElementAt(row).OrigPriceCode == "R")
+                {
+                    // Editing a price whose original code was R marks the line with pricing key M.
+                    SalesEntities.ElementAt(row).EvolveKeyForPricingGP = "M";                    
+                }
+
+                if (this.SalesEntities.ElementAt(row).Price == 0.0m)
+                {
+                    this.SalesEntities.ElementAt(row).SOMarginPercentage = 0;
+                    this.SalesEntities.ElementAt(row).StandardCost = 0;
+                }                
+            }
+
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.StandardCost) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Cost))
+            {
+                //--> If Std. Cost is 0.0, Or Cost and Price is 0.0, Make the GP% cell readonly
+                if (this.SalesEntities.ElementAt(row).StandardCost == 0.0m || (this.SalesEntities.ElementAt(row).Cost == 0.0m && this.SalesEntities.ElementAt(row).Price == 0.0m))
+                {
+                    this.SalesEntities.ElementAt(row).IsGPCell = true;
+                }
+                else
+                {
+                    this.SalesEntities.ElementAt(row).IsGPCell = false;
+                }                
+            }
+            
+            //-->audit if required
+            if (isFieldNotTax && row > -1)
+            {                
+                // LineNumber is kept 1-based from the grid position on every edit except a Tax
+                // edit.
+                this._salesEntities.ElementAt(row).LineNumber = row + 1;
+                this.IsSalesTotals = true;
+
+                if (!_isMultipleDeliveryAdvice)
+                {
+                    this.IsAuditCount++;
+                }
+            }
+
+            this.IsTaxManualChanged = false;
+            _prevLineDiscounts = string.Empty;
+
+            #region If Line & Header Discount has enterd, computeTaxAmount.
+
+            try
+            {
+                if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Price) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.HeaderDiscount) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.SOMarginPercentage) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.NetPercentage))
+                {
+                    if (this.SalesEntities.ElementAt(row).Discount > 0 && this.SalesEntities.ElementAt(row).Price > 0 && SalesEntities.ElementAt(row).Type != (int)SalesTransType.ContainerTracking && SalesEntities.ElementAt(row).Type != (int)SalesTransType.Miscellaneous)
+                    {
+                        // 15 and decimal.Zero are passed the same way in every ComputeTaxAmount
+                        // call in this method.
+                        CommonFunctions.ComputeTaxAmount(this.SalesEntities, TaxCodes, row, AlternativeTaxCode, this._adjustadjacent, 15, decimal.Zero, _priceFractionRounding, EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount), true);
+                    }
+                    else if (this.SalesEntities.ElementAt(row).HeaderDiscLabelAmount > 0 && this.SalesEntities.ElementAt(row).Price > 0 && SalesEntities.ElementAt(row).Type != (int)SalesTransType.ContainerTracking && SalesEntities.ElementAt(row).Type != (int)SalesTransType.Miscellaneous)
+                    {
+                        CommonFunctions.ComputeTaxAmount(this.SalesEntities, TaxCodes, row, AlternativeTaxCode, this._adjustadjacent, 15, decimal.Zero, _priceFractionRounding, EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount), true);                        
+                    }
+                    else if (this._lineDiscountPass == 1 && (Settings.mTradeDiscount.lngMThruster > 0 || IsCheckContractPricingActive) && IsLaunchConvertDeliveryAdvice == false)
+                    {
+                        CommonFunctions.ComputeTaxAmount(this.SalesEntities, TaxCodes, row, AlternativeTaxCode, this._adjustadjacent, 15, decimal.Zero, _priceFractionRounding, EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount), true);
+                    }
+                }
+                else if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.AlternateTaxCode))
+                {
+                    CommonFunctions.ComputeTaxAmount(this.SalesEntities, TaxCodes, row, AlternativeTaxCode, this._adjustadjacent, 15, decimal.Zero, _priceFractionRounding, EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount), true);
+                }
+            }
+            finally
+            {
+            }
+            #endregion
+
+            #region Contract pricing unless bypassed
+            if (!IsSalesFreeHandQuotes && isBypassContractPricing == false && _isContractLoaded)
+            {
+                if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty))
+                {
+                    if (!string.IsNullOrEmpty(this.SalesEntities.ElementAt(row).Number))
+                    {   
+                        CalcContractPricing(row);
+                    }
+                }
+            }
+            #endregion
+
+            #region Manual redux edit flag
+            // The first pass through here only sets _isGridEntered. Later passes can flag a manual
+            // reduction edit.
+            if (_isGridEntered == true)
+            {
+                if ((_blnMarginAuth == true || isTradeDiscountActive == true && IsTradeDiscountLoaded == true) && (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Price) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.GrossPrice)))
+                    this._isManualReduxEdit = true;
+            }
+            else
+                this._isGridEntered = true;
+            #endregion
+
+            #region if not _tradeBasedOnNetValue revert back the NetPercent with its Price
+            if (this.SalesEntities.ElementAt(row).NetPercentage > 0 && !_tradeBasedOnNetValue)
+            {
+                //-- calc new price                
+                if (this.SalesEntities.ElementAt(row).DiscountAmount == this.SalesEntities.ElementAt(row).Price * (this.SalesEntities.ElementAt(row).Qty < 0 ? -1 : 1))
+                    this.SalesEntities.ElementAt(row).DiscountAmount = 0;
+
+                // This applies NetPercentage as a reduction on every call, not only when
+                // NetPercentage is edited. For example, Price 100 at 10 becomes 90, and 81 on the
+                // next edit of the line.
+                this.SalesEntities.ElementAt(row).Price = this.SalesEntities.ElementAt(row).Price * ((decimal)(100 - this.SalesEntities.ElementAt(row).NetPercentage) / 100);
+            }
+            #endregion
+
+            #region Special Pricing Module
+            //special pricing module should be fired only with change in Qty and Number only and specific transaction type
+            //optimized quantity, workspace quantity are handled directly at its cell edit event            
+            if ((fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number)) && (_transactionType == ARSalesType.Sale || _transactionType == ARSalesType.Invoice || _transactionType == ARSalesType.ProFormaBilling || _transactionType == ARSalesType.DeliveryAdvice || _transactionType == ARSalesType.CreditPickup) && IsLaunchConvertDeliveryAdvice == false)
+            {
+                // Price code W lines are not repriced, and lines whose original code is D, R, S or
+                // O keep their price. Only the fraction rounding is restamped on them.
+                if (this.SalesEntities.ElementAt(row).PriceCode != "W")
+                {                   
+
+                    if (this.SalesEntities.ElementAt(row).OrigPriceCode != "D" && this.SalesEntities.ElementAt(row).OrigPriceCode != "R" && this.SalesEntities.ElementAt(row).OrigPriceCode != "S" && this.SalesEntities.ElementAt(row).OrigPriceCode != "O")
+                    {
+                        if (Settings.mMultiCurrency.blnAllowMultiCurr)
+                        {
+                            if (this.SalesEntities.ElementAt(row).IsForeignCurrency)
+                            {
+                                this.SalesEntities.ElementAt(row).MultiCurrencyProfileCode = CustomerCurrencyCode;
+                            }
+                        }
+                        CommonFunctions.ComputePrice(this.SalesEntities, this.CustName, row, this.DocumentDate, this.FXRateType);
+                    }
+
+                    this.SalesEntities.ElementAt(row).PriceFractionRounding = _priceFractionRounding;
+                    
+                }
+            }
+            #endregion
+
+            this._isGridEntered = true;
+            #region DeliveryAdvice : LineDiscOveride
+            // Only delivery advices with a line discount override take the net amount route.
+            // Everything else goes through LineAmountChanged.
+            if (isLineDiscOveride == true && _transactionType == ARSalesType.DeliveryAdvice)
+            {
+                CommonFunctions.ComputeNetAmountDA(this.SalesEntities, this.TaxCodes, row);
+                this._lineDiscOveride = true;
+            }
+            else // -- deliveryadvice : add hidden amounts, multicurrency : field level foreign amount updates
+                LineAmountChanged(this, row, fieldName);
+            #endregion
+
+            #region Clean up isManualreduxEdit
+            if (_isGridEntered == true && (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Price) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.GrossPrice)))
+            {
+                if (this._isManualReduxEdit)
+                    this._isManualReduxEdit = false;
+                if (this.IsSalesFreeHandQuotes && this.SalesEntities.ElementAt(row).TradeDiscAmount == this.SalesEntities.ElementAt(row).Amount)
+                    ComputeInvTradeDiscount(row);
+            }
+            #endregion
+
+            //--automatic manual tax computation----
+            if (this._manualTax == true 
+                && (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.FrgtValue) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Amount) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.DiscountAmount) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount2) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.DiscountAmount2) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Discount3) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.DiscountAmount3) 
+                    || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.HeaderDiscount)) 
+                && isIgnoreManualTax == false)
+            {
+                if (HelperClasses.CommonProperties.ManualTax.blnTax1exc)
+                {
+                    this.SalesEntities.ElementAt(row).TaxAmount = decimal.Zero;
+                    // The tax applies only when amount plus freight plus work exceeds the minimum
+                    // taxable value. Otherwise the tax stays zero.
+                    if (this.SalesEntities.ElementAt(row).Amount + this.SalesEntities.ElementAt(row).FrgtValue + this.SalesEntities.ElementAt(row).WorkAmount > HelperClasses.CommonProperties.ManualTax.lngMinTaxable)
+                    {
+                        if (this.SalesEntities.ElementAt(row).ManualTaxValue1 > 0)
+                        {
+                            // A rate of 7 on a taxable amount of 200 gives 14, and TaxAmount2 is
+                            // zeroed. Tax 1 and tax 2 are treated as mutually exclusive here.
+                            this.SalesEntities.ElementAt(row).TaxAmount = this.SalesEntities.ElementAt(row).TaxableAmount * (this.SalesEntities.ElementAt(row).ManualTaxValue1 / 100);
+                            this.SalesEntities.ElementAt(row).TaxAmount2 = decimal.Zero;
+                        }
+                    }
+                }
+                else
+                    if (this.SalesEntities.ElementAt(row).ManualTaxValue1 > 0)
+                    {
+                        this.SalesEntities.ElementAt(row).TaxAmount = this.SalesEntities.ElementAt(row).TaxableAmount * (this.SalesEntities.ElementAt(row).ManualTaxValue1 / 100);
+                        this.SalesEntities.ElementAt(row).TaxAmount2 = decimal.Zero;
+                    }
+
+                if (HelperClasses.CommonProperties.ManualTax.blnTax2exc)
+                {
+                    this.SalesEntities.ElementAt(row).TaxAmount2 = decimal.Zero;
+                    if (this.SalesEntities.ElementAt(row).Amount + this.SalesEntities.ElementAt(row).FrgtValue + this.SalesEntities.ElementAt(row).WorkAmount > HelperClasses.CommonProperties.ManualTax.lngMinTaxable)
+                    {
+                        if (this.SalesEntities.ElementAt(row).ManualTaxValue2 > 0)
+                        {
+                            this.SalesEntities.ElementAt(row).TaxAmount2 = this.SalesEntities.ElementAt(row).TaxableAmount * (this.SalesEntities.ElementAt(row).ManualTaxValue2 / 100);
+                            this.SalesEntities.ElementAt(row).TaxAmount = decimal.Zero;
+                        }
+                    }
+                }
+                else
+                    if (this.SalesEntities.ElementAt(row).ManualTaxValue2 > 0)
+                    {
+                        this.SalesEntities.ElementAt(row).TaxAmount2 = this.SalesEntities.ElementAt(row).TaxableAmount * (this.SalesEntities.ElementAt(row).ManualTaxValue2 / 100);
+                        this.SalesEntities.ElementAt(row).TaxAmount = decimal.Zero;
+                    }
+
+                // Tax 3 is computed on its own and does not clear the other two taxes.
+                if (HelperClasses.CommonProperties.ManualTax.blnTax3exc)
+                {
+                    this.SalesEntities.ElementAt(row).TaxAmount3 = decimal.Zero;
+
+                    if (this.SalesEntities.ElementAt(row).Amount + this.SalesEntities.ElementAt(row).FrgtValue + this.SalesEntities.ElementAt(row).WorkAmount > HelperClasses.CommonProperties.ManualTax.lngMinTaxable)
+                    {
+                        if (this.SalesEntities.ElementAt(row).ManualTaxValue3 > 0)
+                        {
+                            this.SalesEntities.ElementAt(row).TaxAmount3 = this.SalesEntities.ElementAt(row).TaxableAmount * (this.SalesEntities.ElementAt(row).ManualTaxValue3 / 100);
+                        }
+                    }
+                }
+                else
+                    if (this.SalesEntities.ElementAt(row).ManualTaxValue3 > 0)
+                    {
+                        this.SalesEntities.ElementAt(row).TaxAmount3 = this.SalesEntities.ElementAt(row).TaxableAmount * (this.SalesEntities.ElementAt(row).ManualTaxValue3 / 100);
+                    }
+            }
+
+            // suggest dimension modal every itemnumber update
+            if (this.SalesEntities.ElementAt(row).Type != (int)SalesTransType.ContainerTracking && this.SalesEntities.ElementAt(row).Type != (int)SalesTransType.Miscellaneous)
+            {
+                if (!isBypassDimensionInvoke && fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number) && !string.IsNullOrEmpty(this.SalesEntities.ElementAt(row).Number))
+                {
+                    var dimensionProfile = _salesEntities.ElementAt(row).DimensionProfile;
+                    if (await _salesDB.GetDimensionProfile(dimensionProfile))
+                    {
+                        LoadDimensions(row);
+                    }
+                }
+            }
+
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.IsService) && this.SalesEntities.ElementAt(row).SVCBased == true)
+            {
+                if (this.CustName.Length > 0 && !IsSalesFreeHandQuotes)
+                {
+                    SalesEntities.ElementAt(row).InvoiceFirm = true;
+                }
+            }
+
+            // suggest dimension modal every itemnumber update
+            if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.IsSerialDimension) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.IsMajorDimension) && this.SalesEntities.ElementAt(row).IsMajorDimension == true)
+            {
+                // Serialized dimensions load only for lines already numbered by an earlier edit.
+                int lineNumber = this.SalesEntities.ElementAt(row) != null ? this.SalesEntities.ElementAt(row).LineNumber : 0;
+
+                if (lineNumber > 0)
+                {
+                    LoadSerializedDimensions(row, isCancelAssign, isSerialLot);
+                }
+            }
+
+            if (this.SalesEntities.ElementAt(row).MEmployeeNumber > 0)
+            {
+                if (fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Amount) || fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number))
+                {
+                    CommonFunctions.CalcMoneyEmpl(this.SalesEntities, row);
+                }
+            }
+
+            if (SalesEntities.ElementAt(row).IsInventorySerial && !string.IsNullOrEmpty(this.SalesEntities.ElementAt(row).Number))
+            {
+                //--> if the serial item is imported from the Warehouse Map, trigger SNControlEvent to load Serial Number assigned to the slot previously
+                if (SalesEntities.ElementAt(row).UserData != null)
+                {
+                    // Only the first serial record decides whether the warehouse map load is
+                    // triggered.
+                    if (SalesEntities.ElementAt(row).UserData.ElementAt(0).IsFromWarehouseMap && !SalesEntities.ElementAt(row).UserData.ElementAt(0).IsWHMapItemLoadingProceed)
+                    {
+                        EventSNControl?.Invoke(SalesEntities.ElementAt(row).UserData.ElementAt(0), SalesEntities.ElementAt(row));
+                    }
+                }
+            }
+
+            #region Cn But Sanity Check
+            if (isIgnoreSOItemAvail == false)
+            {
+                // On a linked credit return with the setting set to Y, a Number edit resets the
+                // quantity and inserts a clone priced at the line amount below.
+                if (this.SalesEntities.ElementAt(row).Type == (int)SalesTransType.CreditReturn && fieldName == EnumHelper.GetDescriptionAttribute(SalesFieldName.Number) && _settings.ControlSOItemsAvailFromCreditInvoice == "Y" && this.SalesEntities.ElementAt(row).InvLinked == true)
+                {
+                    decimal lineAmount = this.SalesEntities.ElementAt(row).Amount;
+
+                    //-- reset: BUT lineitemqty
+                    if (this.SalesEntities.ElementAt(row).BuyoutDelInvQty > 0)
+                        BUT_LineItemQty(this.SalesEntities.ElementAt(row), row, isOnCreditForm: true);
+                    else
+                        this.SalesEntities.ElementAt(row).Qty = 0;
+
+                    IsSODiscountChangeAllowed = false;
+
+                    // The recursive call passes isIgnoreSOItemAvail so this block does not run
+                    // again for the same row.
+                    GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), row, isIgnoreSOItemAvail: true);
+
+                    #region handle serial or lot item
+                    if (Settings.mInvItem.blnSerial && (this.SalesEntities.ElementAt(row).IsInventorySerial || this.SalesEntities.ElementAt(row).IsInventoryLot) && this.SalesEntities.ElementAt(row).UserData != null)
+                    {
+                        // A blank row is appended so the last line always has a row after it.
+                        if (this.SalesEntities.Count == row + 1)
+                            this.SalesEntities.Add(new SalesEntity());
+
+                        //--IDictionary
+                        Dictionary<string, List<SerialNumberEntity>> cnButSerialLot = new Dictionary<string, List<SerialNumberEntity>>();
+
+                        cnButSerialLot.Add("CnButSerialLot", this.SalesEntities.ElementAt(row).UserData);
+
+                        this.SalesEntities.ElementAt(row).UserData = new List<SerialNumberEntity>();
+                        // The serial list is replaced with a new list instance holding the same
+                        // records.
+                        this.SalesEntities.ElementAt(row).UserData = this.SalesEntities.ElementAt(row).UserData.Concat(cnButSerialLot["CnButSerialLot"]).ToList<SerialNumberEntity>();
+
+                        cnButSerialLot.Clear();
+                        cnButSerialLot = null;
+                    }
+
+                    #endregion
+
+                    SalesEntity entity = CommonFunctions.GetClone(this.SalesEntities.ElementAt(row));
+                    entity.LineNumber = row + 1;
+                    entity.Price = lineAmount;
+                    // The clone is one unit, or minus one for a negative amount, priced at the
+                    // original line amount, which keeps the total of that line.
+                    entity.Qty = lineAmount < 0 ? -1 : 1;
+                    entity.TaxAmount = 0.0m;
+                    entity.SerialValid = false;
+
+                    // The count is always above row at this point, so the clone is inserted right
+                    // below the edited row and the later line numbers are shifted.
+                    if (this.SalesEntities.Count > row)
+                    {
+                        this.SalesEntities.Insert(row + 1, entity);
+                        new IndexShifter<SalesEntity>(this._salesEntities, row + 1).ShiftIndices();
+                        this._salesEntities.ElementAt(row + 1).LineNumber = row + 2;
+                    }
+                    else
+                        this.SalesEntities.Add(entity);
+
+                    this._isGridEntered = true;
+
+                    new IndexShifter<SalesEntity>(this._salesEntities, row).ShiftIndices();
+                    this._salesEntities.ElementAt(row).LineNumber = row + 1;
+
+                    if (isFieldNotTax && row > -1)
+                    {
+                        this.IsSalesTotals = true;
+                        if (!_isMultipleDeliveryAdvice)
+                        {
+                            this.IsAuditCount++;
+                        }
+                    }
+                    NotifyPropertyChanged(SalesFieldName.SalesEntities);
+                }
+            }
+
+            #endregion
+            CalcTotals();
+            
+            //update row index with 'grid' to 'record status'
+            new IndexShifter<SalesEntity>(this.SalesEntities, row).ShiftIndices();
+            
+            RecNumberChanged(this, new EventArgs());            
+
+            PassThroughFields(row);
+        }
+
+        public void CheckContainers(bool isContainer)
+        {
+            CheckContainer(isContainer);
+        }
+    }
+}

@@ -1,0 +1,88 @@
+namespace Palladium.ViewModels.AcumaticaWebReference {
+    using System.Xml.Serialization;
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.6.1055.0")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/generic/")]
+    public class SO303000ApplicationsServiceCommands {
+        
+        private Key keyDocTypeField;
+        
+        private Key keyReferenceNbrAdjgRefNbrField;
+        
+        private NewRow newRowField;
+
+        private RowNumber rowNumberField;
+
+        private DeleteRow deleteRowField;
+        
+        private Answer dialogAnswerField;
+        
+        private Attachment attachmentField;
+        
+        public Key KeyDocType {
+            get {
+                return this.keyDocTypeField;
+            }
+            set {
+                this.keyDocTypeField = value;
+            }
+        }
+        
+        public Key KeyReferenceNbrAdjgRefNbr {
+            get {
+                return this.keyReferenceNbrAdjgRefNbrField;
+            }
+            set {
+                this.keyReferenceNbrAdjgRefNbrField = value;
+            }
+        }
+        
+        public NewRow NewRow {
+            get {
+                return this.newRowField;
+            }
+            set {
+                this.newRowField = value;
+            }
+        }
+
+        public RowNumber RowNumber {
+            get {
+                return this.rowNumberField;
+            }
+            set {
+                this.rowNumberField = value;
+            }
+        }
+
+        public DeleteRow DeleteRow {
+            get {
+                return this.deleteRowField;
+            }
+            set {
+                this.deleteRowField = value;
+            }
+        }
+        
+        public Answer DialogAnswer {
+            get {
+                return this.dialogAnswerField;
+            }
+            set {
+                this.dialogAnswerField = value;
+            }
+        }
+        
+        public Attachment Attachment {
+            get {
+                return this.attachmentField;
+            }
+            set {
+                this.attachmentField = value;
+            }
+        }
+    }
+}

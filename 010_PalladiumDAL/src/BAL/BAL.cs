@@ -1,0 +1,9 @@
+namespace Palladium.DAL.BAL
+{
+    /// <summary>
+    /// Has no members yet.
+    /// </summary>
+    public class BAL
+    {
+    }
+}

@@ -1,0 +1,208 @@
+using System.Collections.Generic;
+using System.Runtime.Serialization;
+
+namespace Palladium.DAL
+{
+    /// <summary>
+    /// Stock of one part in one bin, with the bin's flags and the quantity chosen to issue from it.
+    /// IsRequired = false on every member means a missing element is not an error: it deserializes
+    /// to 0, false or null.
+    /// </summary>
+    [DataContract]
+    public class InvBinExt
+    {
+        [DataMember(IsRequired = false)]
+        public string strPartNumber { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strDesc { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strUserName { get; set; }
+
+        /// <summary>
+        /// A long here, while InvBOM carries its bin id as a string, so matching the two needs a
+        /// conversion.
+        /// </summary>
+        [DataMember(IsRequired = false)]
+        public long lngBinId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strBinCode { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strLocName { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strDescription { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal decAvail { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal decAlloc { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal decOnHand { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal decMaximumQty { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitAllowed { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitDefault { get; set; }
+
+        /// <summary>
+        /// Quantity taken from this bin. It is set apart from decAvail, decAlloc and decOnHand, so
+        /// nothing here limits it to the available stock.
+        /// </summary>
+        [DataMember(IsRequired = false)]
+        public decimal decIssueQty { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public int intRowId { get; set; }
+
+        /// <summary>
+        /// Together with intRowId, this ties the bin row to a line of the document named by
+        /// strDocId.
+        /// </summary>
+        [DataMember(IsRequired = false)]
+        public int intMainRowId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strDocId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool IsAllowEditing { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public int intItemType { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitInactive { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitPickingBin { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitReceivingBin { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitStockingBin { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitProductionBin { get; set; }
+    }
+
+    /// <summary>
+    /// One component line of a bill of materials. Most numbers are nullable, so a null quantity can
+    /// be told apart from zero.
+    /// </summary>
+    [DataContract]
+    public class InvBOM
+    {
+        [DataMember(IsRequired = false)]
+        public string strPartNumber { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strDesc { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strDocId { get; set; }
+
+        /// <summary>
+        /// Held as a string, unlike the long lngBinId in InvBinExt and InvDocDTBin.
+        /// </summary>
+        [DataMember(IsRequired = false)]
+        public string lngBinId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strBinCode { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public int intLineNo { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public int intMainLineNo { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal? decQty { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strItemPartNumber { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strLocName { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strItemPartNumberDesc { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool IsAutoBuildSameLoc { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal? decGLCalc { get; set; }
+
+        /// <summary>
+        /// Kept next to decQty so a change in the line's quantity can be worked out from the two.
+        /// </summary>
+        [DataMember(IsRequired = false)]
+        public decimal? decOldQty { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strUOM { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal? decBOMQty { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strBinLocation { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal? decAmount { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal? decSelling { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal? decUsedQty { get; set; }
+
+        /// <summary>
+        /// This list and the next have no [DataMember], so the DataContract serializer never writes
+        /// them. They stay null after deserialization unless the caller fills them.
+        /// </summary>
+        public List<InvBinExt> lstInvBinExt { get; set; }
+
+        public List<InvSerialLot> lstSerialLot { get; set; }
+    }
+
+    /// <summary>
+    /// Quantity of one document line held in one bin; lngId is the row's own key.
+    /// </summary>
+    [DataContract]
+    public class InvDocDTBin
+    {
+        [DataMember(IsRequired = false)]
+        public long lngId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strDocId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public int intLineNo { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public long lngBinId { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public decimal decQty { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strBinCode { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public bool bitPickingBin { get; set; }
+    }
+}

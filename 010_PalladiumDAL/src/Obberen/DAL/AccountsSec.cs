@@ -1,0 +1,17 @@
+using System.Runtime.Serialization;
+
+namespace Obberen.DAL
+{
+    /// <summary>
+    /// Pairs an account number with a user name to give that user access to the account.
+    /// </summary>
+    [DataContract]
+    public class AccountsSec
+    {
+        [DataMember(IsRequired = false)]
+        public string intGLNumber { get; set; }
+
+        [DataMember(IsRequired = false)]
+        public string strUserName { get; set; }
+    }
+}

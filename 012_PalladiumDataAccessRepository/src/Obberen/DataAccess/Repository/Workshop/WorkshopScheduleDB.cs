@@ -1,0 +1,53 @@
+using Obberen.BusinessService.Workshop;
+using Obberen.Entities;
+using System.Threading.Tasks;
+using Obberen.Common.Services;
+using System.Collections.Generic;
+using Obberen.Common;
+
+namespace Obberen.DataAccess.Repository.Workshop
+{
+    /// <summary>
+    /// DB Class
+    /// </summary>
+    public class WorkshopScheduleDB
+    {
+        readonly WorkshopScheduleService _workshopScheduleService;
+
+        /// <summary>
+        /// Constructor
+        /// </summary>
+        public WorkshopScheduleDB()
+        {
+            _workshopScheduleService = new WorkshopScheduleService();
+        }
+
+        /// <summary>
+        /// GetSelectedTechnicianData DB logic
+        /// </summary>
+        /// <param name="selectedTechnician">selectedTechnician</param>
+        /// <param name="jobStatus">jobStatus</param>
+        /// <returns>technician data</returns>
+        public async Task<IEnumerable<ProcessDocEntity>> GetSelectedTechnicianData(string selectedTechnician, int jobStatus)
+        {
+            try
+            {
+                if (SharedConstants.IsApiAvail)
+                {
+                    // The technician and job status are joined with no separator, so technician
+                    // "T1" with status 3 gives "GetSelectedTechnicianData/T13".
+                    return await ServiceManager<ProcessDocEntity>.GetResponseAsync("WorkshopSchedule/GetSelectedTechnicianData/" + selectedTechnician + jobStatus);
+                }
+                else
+                {
+                    return _workshopScheduleService.GetSelectedTechnicianData(selectedTechnician, jobStatus);
+                }
+            }
+            catch
+            {
+                throw;
+            }
+        }
+    }
+
+}

@@ -1,0 +1,3 @@
+Imports System.Reflection
+
+<Assembly: AssemblyVersion("2026.9.2.2")> 
