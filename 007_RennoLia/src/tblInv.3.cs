@@ -190,25 +190,25 @@ namespace RennoLia
                             tblInv.bitBC1Enabled = (reader.IsDBNull(reader.GetOrdinal("bitBC1Enabled"))) ? false : reader.GetBoolean(reader.GetOrdinal("bitBC1Enabled"));
                             tblInv.strBC1Type = (reader.IsDBNull(reader.GetOrdinal("strBC1Type"))) ? "" : reader.GetString(reader.GetOrdinal("strBC1Type"));
                             // GetByte expects a tinyint column, so positions are limited to 0-255;
-                            // the byte widens to the int property, and NULL becomes 0.
-                            tblInv.intBC1StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC1StartPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC1StartPos"));
-                            tblInv.intBC1EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC1EndPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC1EndPos"));
+                            // NULL becomes 0.
+                            tblInv.intBC1StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC1StartPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC1StartPos"));
+                            tblInv.intBC1EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC1EndPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC1EndPos"));
                             tblInv.bitBC2Enabled = (reader.IsDBNull(reader.GetOrdinal("bitBC2Enabled"))) ? false : reader.GetBoolean(reader.GetOrdinal("bitBC2Enabled"));
                             tblInv.strBC2Type = (reader.IsDBNull(reader.GetOrdinal("strBC2Type"))) ? "" : reader.GetString(reader.GetOrdinal("strBC2Type"));
-                            tblInv.intBC2StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC2StartPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC2StartPos"));
-                            tblInv.intBC2EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC2EndPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC2EndPos"));
+                            tblInv.intBC2StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC2StartPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC2StartPos"));
+                            tblInv.intBC2EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC2EndPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC2EndPos"));
                             tblInv.bitBC3Enabled = (reader.IsDBNull(reader.GetOrdinal("bitBC3Enabled"))) ? false : reader.GetBoolean(reader.GetOrdinal("bitBC3Enabled"));
                             tblInv.strBC3Type = (reader.IsDBNull(reader.GetOrdinal("strBC3Type"))) ? "" : reader.GetString(reader.GetOrdinal("strBC3Type"));
-                            tblInv.intBC3StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC3StartPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC3StartPos"));
-                            tblInv.intBC3EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC3EndPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC3EndPos"));
+                            tblInv.intBC3StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC3StartPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC3StartPos"));
+                            tblInv.intBC3EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC3EndPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC3EndPos"));
                             tblInv.bitBC4Enabled = (reader.IsDBNull(reader.GetOrdinal("bitBC4Enabled"))) ? false : reader.GetBoolean(reader.GetOrdinal("bitBC4Enabled"));
                             tblInv.strBC4Type = (reader.IsDBNull(reader.GetOrdinal("strBC4Type"))) ? "" : reader.GetString(reader.GetOrdinal("strBC4Type"));
-                            tblInv.intBC4StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC4StartPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC4StartPos"));
-                            tblInv.intBC4EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC4EndPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC4EndPos"));
+                            tblInv.intBC4StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC4StartPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC4StartPos"));
+                            tblInv.intBC4EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC4EndPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC4EndPos"));
                             tblInv.bitBC5Enabled = (reader.IsDBNull(reader.GetOrdinal("bitBC5Enabled"))) ? false : reader.GetBoolean(reader.GetOrdinal("bitBC5Enabled"));
                             tblInv.strBC5Type = (reader.IsDBNull(reader.GetOrdinal("strBC5Type"))) ? "" : reader.GetString(reader.GetOrdinal("strBC5Type"));
-                            tblInv.intBC5StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC5StartPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC5StartPos"));
-                            tblInv.intBC5EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC5EndPos"))) ? 0 : reader.GetByte(reader.GetOrdinal("intBC5EndPos"));
+                            tblInv.intBC5StartPos = (reader.IsDBNull(reader.GetOrdinal("intBC5StartPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC5StartPos"));
+                            tblInv.intBC5EndPos = (reader.IsDBNull(reader.GetOrdinal("intBC5EndPos"))) ? (byte)0 : reader.GetByte(reader.GetOrdinal("intBC5EndPos"));
                             tblInv.strVoucherCode = (reader.IsDBNull(reader.GetOrdinal("strVoucherCode"))) ? "" : reader.GetString(reader.GetOrdinal("strVoucherCode"));
                             tblInv.strDescription = (reader.IsDBNull(reader.GetOrdinal("strDescription"))) ? "" : reader.GetString(reader.GetOrdinal("strDescription"));
                             tblInv.strWindow = (reader.IsDBNull(reader.GetOrdinal("strWindow"))) ? "" : reader.GetString(reader.GetOrdinal("strWindow"));

@@ -12,45 +12,8 @@ namespace RennoLia
     /// that load it. Nullable database columns are mapped to "", 0 or false, so string properties
     /// filled by these loaders are never null.
     /// </summary>
-    public class tblInv
+    public partial class tblInv
     {
-        public string strPartNumber { get; set; }
-        public string strDesc { get; set; }
-        public string intType { get; set; }
-        public string strCategory { get; set; }
-        public decimal decLastPPUnit { get; set; }
-        public bool bitUseBOM { get; set; }
-        public bool bitInactive { get; set; }
-        public decimal decSumAvail { get; set; }
-        public decimal decSumAlloc { get; set; }
-        public decimal decSumOnHand { get; set; }
-        public decimal decSumValue { get; set; }
-        public decimal decSumOnOrder { get; set; }
-        public string strField1 { get; set; }
-        public string strField2 { get; set; }
-        public string strField3 { get; set; }
-        public string strField4 { get; set; }
-        public string strField5 { get; set; }
-        public string strField6 { get; set; }
-        public string strBarCode { get; set; }
-        public bool bitInvSerialType { get; set; }
-        public string strBarCode2 { get; set; }
-        public bool bitTrackExpiryDate { get; set; }
-        public string strPricelist { get; set; }
-        public decimal decSelling { get; set; }
-        public int intDecimalQuantity { get; set; }
-        public string strCuVeID { get; set; }
-        public string strSubCategory { get; set; }
-        public decimal decSumManuf { get; set; }
-        public string strSubCategoryGroup { get; set; }
-        public decimal decMovingAvgCost { get; set; }
-        public int intRecordCount { get; set; }
-        public string strMainCategory { get; set; }
-        public decimal BudgetQty { get; set; }
-        public String BudgetFrequency { get; set; }
-        public decimal decTransferOrder { get; set; }
-        public decimal decGoodsInTransit { get; set; }
-
         /// <summary>
         /// Returns every stock item matching the type, price list date and filter type, without
         /// location or paging. Only intType and strPricelist are taken from objRecord; every other

@@ -13,7 +13,7 @@ namespace RennoLia
     /// must fill every field it needs. Unset DateTime members stay at DateTime.MinValue rather than
     /// null, and unset numbers stay at zero.
     /// </summary>
-    public class tblInv
+    public partial class tblInv
     {
         public string strPartNumber { get; set; }
 
