@@ -1,6 +1,5 @@
 using System;
 using System.Data.SqlClient;
-using PallComLib.IS;
 
 namespace Palladium.DAL
 {

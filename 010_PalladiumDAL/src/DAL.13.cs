@@ -6,6 +6,7 @@ namespace Palladium.DAL {
     using System.ComponentModel;
     using System.Collections.Generic;
     using System.Linq;
+    using DataTransferObjects = Palladium.DAL;
 
     public partial class DAL {
 

@@ -1,4 +1,3 @@
-using Palladium.DAL.Enums;
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -10,12 +10,8 @@ namespace Palladium.DAL
     /// <summary>
     ///  Class to Handle the DB Access for Palladium
     /// </summary>
-    public class DAL
+    public partial class DAL
     {
-        //connection string string for database access
-
-        private string _connectionString;
-
         //FINANCIAL
  
         public List<Account> Accounts_Search(Account _account)

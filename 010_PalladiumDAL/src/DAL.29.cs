@@ -5,7 +5,6 @@ using System.Data.Common;
 using System.Windows.Forms;
 using System.Windows;
 
-using MyFormControls;
 
 namespace Palladium.DAL
 {

@@ -6,7 +6,6 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data;
 using System.Data.SqlClient;
-using PallComLibSt;
 
 namespace Palladium.DAL {
     public partial class DAL{

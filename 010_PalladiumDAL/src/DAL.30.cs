@@ -1,5 +1,4 @@
 using Palladium.DAL.Models.Tables;
-using Palladium.UI;
 using System;
 using System.Collections.Generic;
 using System.Data;

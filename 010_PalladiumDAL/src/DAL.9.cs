@@ -1,4 +1,3 @@
-using PallminiObj;
 
 namespace Palladium.DAL
 {

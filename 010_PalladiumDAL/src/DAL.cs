@@ -7,8 +7,6 @@ namespace Palladium.DAL
     public partial class DAL
     {
 
-        private string _connectionString;
-
         /// <summary>
         /// Only the connection string is kept. Each method without a connection argument opens, and
         /// through using disposes, its own connection.

@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
-using PalladiumBI.BI;
 using System.Data.SqlClient;
 using System.Data.Common;
 

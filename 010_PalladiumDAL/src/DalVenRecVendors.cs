@@ -2,8 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using System.Data;
-using PallComLibSt;
-using Palladium.BLL;
 
 
 namespace Palladium.DAL

@@ -1,17 +1,7 @@
 using System;
 using System.Data.SqlClient;
 using System.Runtime.Serialization;
-using NorreLio.Common.Exceptions;
-using NorreLio.Common.Functions;
-using NorreLio.Common.Global.Distribution;
-using NorreLio.Common.Log;
-using NorreLio.Common.Settings.Distribution;
-using NorreLio.Palladium.Common.Exceptions;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.Distribution;
-using NorreLio.Palladium.Server.Code;
-using NorreLio.Palladium.Server.Code.Distribution;
-using DrararaGlobalDataLayer.SharedData.Settings;
 
 namespace Palladium.DAL
 {

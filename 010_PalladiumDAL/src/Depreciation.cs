@@ -1,4 +1,3 @@
-using PallComLib.IS;
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;

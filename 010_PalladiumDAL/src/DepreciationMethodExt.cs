@@ -1,6 +1,5 @@
 using System.Data.SqlClient;
 
-using DrararaGlobalDataLayer.SharedData.Settings;
 using NorreLio.Palladium.Common.Settings;
 
 namespace Palladium.DAL

@@ -1,4 +1,3 @@
-using PallComLib;
 using System;
 using System.Data.SqlClient;
 

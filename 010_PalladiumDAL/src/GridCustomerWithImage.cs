@@ -1,6 +1,5 @@
 using System.Runtime.Serialization;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.Distribution;
 
 namespace Palladium.DAL
 {

@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.Serialization;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.Distribution;
 
 namespace Palladium.DAL
 {

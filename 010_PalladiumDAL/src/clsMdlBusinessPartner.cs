@@ -139,7 +139,7 @@ namespace Palladium.DAL
             {
                 // A null bitInactive counts as ACTIVE, so only an explicit true marks the
                 // department inactive.
-                _inactive = (bitInactive != null && (bool)bitInactive == true) ? eActivityType.INACTIVE : eActivityType.ACTIVE;
+                _inactive = (bitInactive != null && (bool)bitInactive == true) ? eActivityType.Inactive : eActivityType.Active;
                 return _inactive;
             }
         }

@@ -81,7 +81,7 @@ namespace Palladium.DAL
         {
             get
             {
-                _inactive = (bitInactive != null && (bool)bitInactive == true) ? eActivityType.INACTIVE : eActivityType.ACTIVE;
+                _inactive = (bitInactive != null && (bool)bitInactive == true) ? eActivityType.Inactive : eActivityType.Active;
                 return _inactive;
             }
         }
@@ -132,7 +132,7 @@ namespace Palladium.DAL
         {
             get
             {
-                _inactive = (bitInactive != null && (bool)bitInactive == true) ? eActivityType.INACTIVE : eActivityType.ACTIVE;
+                _inactive = (bitInactive != null && (bool)bitInactive == true) ? eActivityType.Inactive : eActivityType.Active;
                 return _inactive;
             }
         }

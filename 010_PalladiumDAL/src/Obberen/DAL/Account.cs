@@ -4,7 +4,7 @@ using System.ComponentModel;
 using System.Runtime.Serialization;
 using System.Collections.ObjectModel;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Data contract for one general ledger account. Only members marked DataMember are serialized;

@@ -1,6 +1,6 @@
 using System.Runtime.Serialization;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Account set record; its GL members hold account numbers as strings, matching intGLNumber in

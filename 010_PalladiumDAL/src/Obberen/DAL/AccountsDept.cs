@@ -1,6 +1,6 @@
 using System.Runtime.Serialization;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Balances for one account within one department, holding the same base and F balance pairs as

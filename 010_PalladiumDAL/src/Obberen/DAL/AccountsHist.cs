@@ -1,7 +1,7 @@
 using System;
 using System.Runtime.Serialization;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Historical copy of an account, keyed by uidYearID together with intGLNumber.

@@ -1,6 +1,6 @@
 using System.Runtime.Serialization;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Prior-year copy of an account with the same members as AccountsHist apart from the year key.

@@ -1,6 +1,6 @@
 using System.Runtime.Serialization;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Legend mapping one account type to a range of account numbers.

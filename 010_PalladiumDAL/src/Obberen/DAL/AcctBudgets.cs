@@ -1,6 +1,6 @@
 using System.Runtime.Serialization;
 
-namespace Obberen.DAL
+namespace Palladium.DAL
 {
     /// <summary>
     /// Budget for one account over twelve fixed periods, one member per period.
