@@ -815,7 +815,7 @@ namespace C1.Win.C1SplitContainer
         {
             if (!_initializing && _useNestedVisualStyle)
                 foreach (C1SplitterPanel panel in _panels)
-                    panel.VStyleChanged(region);
+                    panel.ApplySyncedPropertyToNested(region);
         }
 
         /// <summary>
@@ -923,7 +923,7 @@ namespace C1.Win.C1SplitContainer
                     _useNestedVisualStyle = value;
                     if (value && !_initializing)
                         foreach (C1SplitterPanel p in _panels)
-                            p.ApplyVisualStyle();
+                            p.ApplySettingsToNestedContainers();
                 }
             }
         }
