@@ -7,9 +7,9 @@ Public Module mSysVariables
 
     Public PL_CurrentCompanyName As String = ""
     Public PL_CurrentConnectionString As String = ""
-    Public PL_RegisteredCompanyName As String = ""
-    ''' <summary>Install key of the licence; empty runs the program in evaluation mode.</summary>
-    Public PL_InstallKey As String = ""
+    ''' <summary>Company and install key of the licence (clProdSet); an empty key runs the program in evaluation mode.</summary>
+    Public PL_RegisteredCompanyName As String = New clProdSet(clProdSet.PalladiumApplication.Palladium).GetRegisteredCompanyName()
+    Public PL_InstallKey As String = New clProdSet(clProdSet.PalladiumApplication.Palladium).GetInstallKey()
     Public PL_VPNModeOn As Boolean
 
     Public dteSessionDate As Date = Date.Today
@@ -22,6 +22,10 @@ Public Module mSysVariables
     Public dteMaximumAllowed As Date
 
     Public blnInvAdjDisallowed As Boolean
+    ''' <summary>The logged-in user's settings, loaded when the company opens.</summary>
+    Public PL_UserSettings As clUserSet
+    Public PL_JournalConsolidation As mEnums.PL_LedgerConsolidationMode
+    Public PL_CurrentSpellCheckDictionary As mEnums.PL_SpellCheckMode
 
     ' Print the company logo on these documents (company setup, logo options).
     Public PL_LogoARInvoices As Boolean

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class EntContractInvoiceReport
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -102,7 +102,7 @@ Partial Public Class EntContractInvoiceReport
         Me.Line5 = New GrapeCity.ActiveReports.SectionReportModel.Line()
         Me.txtNotes = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsContract1 = New Obberen.Reports.dsContract()
+        Me.DsContract1 = New Palladium.Reports.dsContract()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoAddress1 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoAddress2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arBudgets
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -57,26 +57,26 @@ Partial Public Class arBudgets
     Private WithEvents SumofPeriod111 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofPeriod121 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Public WithEvents DsBudgets1 As dsBudgets
-    Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period1 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period2 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period3 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period4 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period5 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period6 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period7 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period8 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period9 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period10 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period11 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents Period12 As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DecimalSpaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period1 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period2 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period3 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period4 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period5 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period6 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period7 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period8 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period9 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period10 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period11 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Period12 As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents DecimalSpaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
+    Public WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
     'NOTE: The following procedure is required by the ActiveReports Designer
     'It can be modified using the ActiveReports Designer.
     'Do not modify it using the code editor.

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 ''' <summary>
 ''' Budget report grouped by the Type field; ActiveReports starts a new group each time Type changes
 ''' between rows, so unsorted rows repeat headings and split subtotals.

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustPricelistSend
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -55,7 +55,7 @@ Partial Public Class arCustPricelistSend
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo3 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsCustPricelist1 = New Obberen.Reports.dsCustPricelist()
+        Me.DsCustPricelist1 = New Palladium.Reports.dsCustPricelist()
         Me.CustomerName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Pricelist = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arETIMSVendorPurch
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -65,7 +65,7 @@ Partial Public Class arETIMSVendorPurch
         Me.GroupNameTPIN1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofTotalCost1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsVendorPurch1 = New Obberen.Reports.dsETIMSPurchasesSummary()
+        Me.DsVendorPurch1 = New Palladium.Reports.dsETIMSPurchasesSummary()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

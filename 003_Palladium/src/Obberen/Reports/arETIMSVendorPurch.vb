@@ -4,7 +4,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports GrapeCity.ActiveReports.Extensibility
 Imports GrapeCity.ActiveReports.Extensibility.Section
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Public Class arETIMSVendorPurch
 
     Private Sub arETIMSVendorPurch_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Collections.Generic
 
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arJournalEnt
 	Inherits GrapeCity.ActiveReports.SectionReport
@@ -50,7 +50,7 @@ Partial Public Class arJournalEnt
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
 		Me.Period = New GrapeCity.ActiveReports.SectionReportModel.Parameter
 		Me.DisplayComment = New GrapeCity.ActiveReports.SectionReportModel.Parameter
-		Me.DsJournalEnt1 = New Obberen.Reports.dsJournalEnt
+		Me.DsJournalEnt1 = New Palladium.Reports.dsJournalEnt
 		Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter
 		Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter
 		CType(Me.Account1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -468,7 +468,7 @@ Partial Public Class arJournalEnt
 	Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
 	Private WithEvents lblComment As GrapeCity.ActiveReports.SectionReportModel.Label
 	Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Public WithEvents DsJournalEnt1 As Obberen.Reports.dsJournalEnt
+    Public WithEvents DsJournalEnt1 As Palladium.Reports.dsJournalEnt
 	Public WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
 	Public WithEvents Period As GrapeCity.ActiveReports.SectionReportModel.Parameter
 	Public WithEvents DisplayComment As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Partial Public Class arJournalEnt
 
     Private Sub Section2_Format(sender As Object, e As EventArgs) Handles Section2.Format

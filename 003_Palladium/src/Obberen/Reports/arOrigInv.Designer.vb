@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arOrigInv
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Partial Public Class arOrigInv
         Me.Text9 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.Line1 = New GrapeCity.ActiveReports.SectionReportModel.Line()
-        Me.DsOrigInv1 = New Obberen.Reports.dsOrigInv()
+        Me.DsOrigInv1 = New Palladium.Reports.dsOrigInv()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 Imports System.Drawing
 Imports System.Linq
 
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 ''' <summary>
 ''' Landscape report grouped by lngEntID, with one header per document and detail rows from
 ''' tblInvDocDT, highlighting line changes between revisions.

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Public Class arPODManagement
 
     Private Sub arPODManagement_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart

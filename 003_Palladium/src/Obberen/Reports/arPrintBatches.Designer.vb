@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPrintBatches
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -38,7 +38,7 @@ Partial Public Class arPrintBatches
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsPrintBatches1 = New Obberen.Reports.dsPrintBatches()
+        Me.DsPrintBatches1 = New Palladium.Reports.dsPrintBatches()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.RecordsCount = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Public Class arPrintBatches
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Partial Public Class dsAssets
     Inherits Global.System.Data.DataSet
     

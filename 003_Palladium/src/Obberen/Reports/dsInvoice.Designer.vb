@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Partial Public Class dsInvoice
     Inherits Global.System.Data.DataSet
     

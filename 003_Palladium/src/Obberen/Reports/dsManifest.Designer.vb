@@ -1,4 +1,4 @@
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Partial Public Class dsManifest
     Inherits Global.System.Data.DataSet
     
@@ -413,66 +413,6 @@ Partial Public Class dsManifest
      Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
     Partial Public Class tblContainersDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblContainersRow)
-        
-        Private columnstrCntDocID As Global.System.Data.DataColumn
-        
-        Private columndteSystemDate As Global.System.Data.DataColumn
-        
-        Private columndteJournalDate As Global.System.Data.DataColumn
-        
-        Private columndteRequired As Global.System.Data.DataColumn
-        
-        Private columnstrUserName As Global.System.Data.DataColumn
-        
-        Private columnstrCustName As Global.System.Data.DataColumn
-        
-        Private columnstrSoldTo As Global.System.Data.DataColumn
-        
-        Private columnstrShipTo As Global.System.Data.DataColumn
-        
-        Private columnstrReference As Global.System.Data.DataColumn
-        
-        Private columnstrType As Global.System.Data.DataColumn
-        
-        Private columnbitHistoryTrans As Global.System.Data.DataColumn
-        
-        Private columnstrNotes As Global.System.Data.DataColumn
-        
-        Private columnstrTrackingNo As Global.System.Data.DataColumn
-        
-        Private columnstrWayBillNo As Global.System.Data.DataColumn
-        
-        Private columnbitPrinted As Global.System.Data.DataColumn
-        
-        Private columnbitEmailed As Global.System.Data.DataColumn
-        
-        Private columndecTotalValue As Global.System.Data.DataColumn
-        
-        Private columndecVolW As Global.System.Data.DataColumn
-        
-        Private columndecVolH As Global.System.Data.DataColumn
-        
-        Private columndecVolD As Global.System.Data.DataColumn
-        
-        Private columndecCuVol As Global.System.Data.DataColumn
-        
-        Private columndecWeight As Global.System.Data.DataColumn
-        
-        Private columnbitCustMultiple As Global.System.Data.DataColumn
-        
-        Private columnstrDelRouteCode As Global.System.Data.DataColumn
-        
-        Private columnstrDelVehicleCode As Global.System.Data.DataColumn
-        
-        Private columnstrDelDriverCode As Global.System.Data.DataColumn
-        
-        Public Event tblContainersRowChanging As tblContainersRowChangeEventHandler
-        
-        Public Event tblContainersRowChanged As tblContainersRowChangeEventHandler
-        
-        Public Event tblContainersRowDeleting As tblContainersRowChangeEventHandler
-        
-        Public Event tblContainersRowDeleted As tblContainersRowChangeEventHandler
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _

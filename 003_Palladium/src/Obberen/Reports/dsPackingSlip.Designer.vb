@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace Obberen.Reports
+Namespace Palladium.Reports
 Partial Public Class dsPackingSlip
     Inherits Global.System.Data.DataSet
     
@@ -346,64 +346,6 @@ Partial Public Class dsPackingSlip
     Partial Public Class tblShipmentsDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblShipmentsRow)
         
-        Private columnstrShpDocID As Global.System.Data.DataColumn
-        
-        Private columndteSystemDate As Global.System.Data.DataColumn
-        
-        Private columndteJournalDate As Global.System.Data.DataColumn
-        
-        Private columndteRequired As Global.System.Data.DataColumn
-        
-        Private columnstrUserName As Global.System.Data.DataColumn
-        
-        Private columnstrCustName As Global.System.Data.DataColumn
-        
-        Private columnstrSoldTo As Global.System.Data.DataColumn
-        
-        Private columnstrShipTo As Global.System.Data.DataColumn
-        
-        Private columnstrReference As Global.System.Data.DataColumn
-        
-        Private columnbitHistoryTrans As Global.System.Data.DataColumn
-        
-        Private columnstrNotes As Global.System.Data.DataColumn
-        
-        Private columnstrTrackingNo As Global.System.Data.DataColumn
-        
-        Private columnstrWayBillNo As Global.System.Data.DataColumn
-        
-        Private columnbitPrinted As Global.System.Data.DataColumn
-        
-        Private columnbitEmailed As Global.System.Data.DataColumn
-        
-        Private columndecTotalValue As Global.System.Data.DataColumn
-        
-        Private columndecVolW As Global.System.Data.DataColumn
-        
-        Private columndecVolH As Global.System.Data.DataColumn
-        
-        Private columndecVolD As Global.System.Data.DataColumn
-        
-        Private columndecCuVol As Global.System.Data.DataColumn
-        
-        Private columndecWeight As Global.System.Data.DataColumn
-        
-        Private columnstrType As Global.System.Data.DataColumn
-        
-        Private columnbitCustMultiple As Global.System.Data.DataColumn
-        
-        Private columnstrDelRouteCode As Global.System.Data.DataColumn
-        
-        Private columnstrDelVehicleCode As Global.System.Data.DataColumn
-        
-        Private columnstrDelDriverCode As Global.System.Data.DataColumn
-        
-        Private columndecVolumetricWeight As Global.System.Data.DataColumn
-        
-        Private columndecFactor As Global.System.Data.DataColumn
-        
-        Private columnstrUnitOfMeasure As Global.System.Data.DataColumn
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Sub New()
@@ -582,18 +524,6 @@ Partial Public Class dsPackingSlip
                 Return Me.columndecVolH
             End Get
         End Property
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblShipmentsRowChanging As tblShipmentsRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblShipmentsRowChanged As tblShipmentsRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblShipmentsRowDeleting As tblShipmentsRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblShipmentsRowDeleted As tblShipmentsRowChangeEventHandler
         
     End Class
     

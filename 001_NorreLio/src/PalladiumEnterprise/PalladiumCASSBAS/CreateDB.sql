@@ -1,0 +1,7064 @@
+-- CreateDB: the company database (one per company, paldb<Company>). Run by CASSBAS batch by
+-- batch (a batch ends at a line holding only GO) on a connection to the new, empty database.
+-- Plain T-SQL. Tables, then the procedures and functions the data layers call, module by module.
+
+-- Splits a delimited list into a one-column table ([Value]); used as
+-- "x IN (SELECT * FROM fnSplitStringAsTable(@List, ','))". Empty items are left out.
+CREATE FUNCTION [dbo].[fnSplitStringAsTable]
+(
+    @String nvarchar(max),
+    @Delimiter nvarchar(10)
+)
+RETURNS @Result TABLE ([Value] nvarchar(4000))
+AS
+BEGIN
+    DECLARE @Pos int;
+    DECLARE @Item nvarchar(4000);
+    DECLARE @DelimLen int = DATALENGTH(@Delimiter) / 2;
+    IF @String IS NULL RETURN;
+    WHILE LEN(@String) > 0
+    BEGIN
+        SET @Pos = CHARINDEX(@Delimiter, @String);
+        IF @Pos = 0
+        BEGIN
+            SET @Item = @String;
+            SET @String = '';
+        END
+        ELSE
+        BEGIN
+            SET @Item = SUBSTRING(@String, 1, @Pos - 1);
+            SET @String = SUBSTRING(@String, @Pos + @DelimLen, LEN(@String));
+        END
+        SET @Item = LTRIM(RTRIM(@Item));
+        IF LEN(@Item) > 0
+            INSERT INTO @Result ([Value]) VALUES (@Item);
+    END
+    RETURN;
+END
+GO
+
+-- ===========================================================================================
+-- Tables
+-- ===========================================================================================
+
+CREATE TABLE [dbo].[tblUsers] (
+    [strUserName] nvarchar(100) NOT NULL,
+    [strName] nvarchar(255) NULL,
+    [strCellNumber] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strPassword] nvarchar(255) NULL,
+    [blnIsAdmin] bit NULL DEFAULT 0,
+    [blnIsLockedOut] bit NULL DEFAULT 0,
+    [blnMustChange] bit NULL DEFAULT 0,
+    [blnCompany] bit NULL DEFAULT 0,
+    [blnCoFileHandle] bit NULL DEFAULT 0,
+    [blnGL] bit NULL DEFAULT 0,
+    [blnPayables] bit NULL DEFAULT 0,
+    [blnPayPayments] bit NULL DEFAULT 0,
+    [blnReceivables] bit NULL DEFAULT 0,
+    [blnRecReceipts] bit NULL DEFAULT 0,
+    [blnInventory] bit NULL DEFAULT 0,
+    [blnInvAdjust] bit NULL DEFAULT 0,
+    [blnInvCount] bit NULL DEFAULT 0,
+    [blnSMS] bit NULL DEFAULT 0,
+    [blnBusMgr] bit NULL DEFAULT 0,
+    [blnPOS] bit NULL DEFAULT 0,
+    [blnProjects] bit NULL DEFAULT 0,
+    [dteLastLogin] datetime NULL,
+    [blnCashBook] bit NULL DEFAULT 0,
+    [blnReminders] bit NULL DEFAULT 0,
+    [blnMarketing] bit NULL DEFAULT 0,
+    [blnCollection] bit NULL DEFAULT 0,
+    [blnPOSCash] bit NULL DEFAULT 0,
+    [blnCoAdmin] bit NULL DEFAULT 0,
+    [blnMainSum] bit NULL DEFAULT 0,
+    [blnAcctSets] bit NULL DEFAULT 0,
+    [blnJournal] bit NULL DEFAULT 0,
+    [blnBankTrans] bit NULL DEFAULT 0,
+    [blnBankRecon] bit NULL DEFAULT 0,
+    [blnAPPurch] bit NULL DEFAULT 0,
+    [blnAPTax] bit NULL DEFAULT 0,
+    [blnARCredit] bit NULL DEFAULT 0,
+    [blnARSales] bit NULL DEFAULT 0,
+    [blnARBatch] bit NULL DEFAULT 0,
+    [blnInvPricelists] bit NULL DEFAULT 0,
+    [blnInvLoc] bit NULL DEFAULT 0,
+    [blnInvCats] bit NULL DEFAULT 0,
+    [blnInvAssbly] bit NULL DEFAULT 0,
+    [blnInvTrans] bit NULL DEFAULT 0,
+    [blnSMSCredits] bit NULL DEFAULT 0,
+    [blnPOSDrop] bit NULL DEFAULT 0,
+    [blnBulkSMS] bit NULL DEFAULT 0,
+    [blnGLExpense] bit NULL DEFAULT 0,
+    [blnDeposits] bit NULL DEFAULT 0,
+    [blnInvPDT] bit NULL DEFAULT 0,
+    [blnARPersons] bit NULL DEFAULT 0,
+    [APBatch] nvarchar(100) NULL,
+    [blnAPBrowser] bit NULL DEFAULT 0,
+    [blnARBrowser] bit NULL DEFAULT 0,
+    [blnTemplates] bit NULL DEFAULT 0,
+    [blnAREmail] bit NULL DEFAULT 0,
+    [blnWHRec] bit NULL DEFAULT 0,
+    [blnWHPick] bit NULL DEFAULT 0,
+    [blnWHBatch] bit NULL DEFAULT 0,
+    [uidUserID] uniqueidentifier NULL,
+    [blnFiles] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [blnCycle] bit NULL DEFAULT 0,
+    [blnInterest] bit NULL DEFAULT 0,
+    [blnAPOrders] bit NULL DEFAULT 0,
+    [blnAPReq] bit NULL DEFAULT 0,
+    [blnAROrders] bit NULL DEFAULT 0,
+    [blnARQuotes] bit NULL DEFAULT 0,
+    [blnARQuSys] bit NULL DEFAULT 0,
+    [blnWHStPick] bit NULL DEFAULT 0,
+    [blnInvBrowser] bit NULL DEFAULT 0,
+    [blnWHShp] bit NULL DEFAULT 0,
+    [blnWHPrPack] bit NULL DEFAULT 0,
+    [blnWHCont] bit NULL DEFAULT 0,
+    [blnWHMani] bit NULL DEFAULT 0,
+    [blnWHShBrow] bit NULL DEFAULT 0,
+    [JobCost] nvarchar(100) NULL,
+    [GLDept] nvarchar(100) NULL,
+    [blnSubLedger] bit NULL DEFAULT 0,
+    [blnCLetters] bit NULL DEFAULT 0,
+    [blnTop20] bit NULL DEFAULT 0,
+    [blnTransTab] bit NULL DEFAULT 0,
+    [blnRecPayJournal] bit NULL DEFAULT 0,
+    [blnARCats] bit NULL DEFAULT 0,
+    [blnInvDiscMatrix] bit NULL DEFAULT 0,
+    [blnARBlockDesc] bit NULL DEFAULT 0,
+    [blnARBlockUnit] bit NULL DEFAULT 0,
+    [blnARBlockDiscount] bit NULL DEFAULT 0,
+    [blnAPBlockDesc] bit NULL DEFAULT 0,
+    [blnAPBlockUnit] bit NULL DEFAULT 0,
+    [blnAPBlockDiscount] bit NULL DEFAULT 0,
+    [blnWHDelDriver] bit NULL DEFAULT 0,
+    [blnWHDelVehicle] bit NULL DEFAULT 0,
+    [blnWHDelRoute] bit NULL DEFAULT 0,
+    [blnARCreditRequests] bit NULL DEFAULT 0,
+    [blnBITab] bit NULL DEFAULT 0,
+    [blnBICubeAdd] bit NULL DEFAULT 0,
+    [blnBICubeEdit] bit NULL DEFAULT 0,
+    [blnBICubeDelete] bit NULL DEFAULT 0,
+    [blnBIViewAdd] bit NULL DEFAULT 0,
+    [blnBIViewEdit] bit NULL DEFAULT 0,
+    [blnBIViewDelete] bit NULL DEFAULT 0,
+    [blnARSendPricelists] bit NULL DEFAULT 0,
+    [blnInvNumConv] bit NULL DEFAULT 0,
+    [blnInvSerialTypes] bit NULL DEFAULT 0,
+    [blnAPCats] bit NULL DEFAULT 0,
+    [blnARPrintPreview] bit NULL DEFAULT 0,
+    [blnARCNChangesAllowed] bit NULL DEFAULT 0,
+    [blnARPriceChangeAllowed] bit NULL DEFAULT 0,
+    [blnAPDNChangesAllowed] bit NULL DEFAULT 0,
+    [blnARInvoiceAdjAllowed] bit NULL DEFAULT 0,
+    [blnARAllowCreditNotesAndRequestItems] bit NULL DEFAULT 0,
+    [blnAPPaymentApprovals] bit NULL DEFAULT 0,
+    [blnInvForecasting] bit NULL DEFAULT 0,
+    [blnInvBarcode] bit NULL DEFAULT 0,
+    [blnInvItemCostUpdater] bit NULL DEFAULT 0,
+    [blnInvItemRenaming] bit NULL DEFAULT 0,
+    [blnAPECOMSettings] bit NULL DEFAULT 0,
+    [blnAPShowStatsOnDocs] bit NULL DEFAULT 0,
+    [blnARShowStatsOnDocs] bit NULL DEFAULT 0,
+    [blnGLOpenItemAlloc] bit NULL DEFAULT 0,
+    [blnGLLR] bit NULL DEFAULT 0,
+    [blnGLLRFin] bit NULL DEFAULT 0,
+    [blnGLLRFinBalSheetStd] bit NULL DEFAULT 0,
+    [blnGLLRFinBalSheetComp] bit NULL DEFAULT 0,
+    [blnGLLRFinIncomeStd] bit NULL DEFAULT 0,
+    [blnGLLRFinIncomeComp] bit NULL DEFAULT 0,
+    [blnGLLRFinIncomeMulti] bit NULL DEFAULT 0,
+    [blnGLLRFinIncomeGP] bit NULL DEFAULT 0,
+    [blnGLLRFinIncomeMini] bit NULL DEFAULT 0,
+    [blnGLLRFinTrialBal] bit NULL DEFAULT 0,
+    [blnGLLRFinPerMovement] bit NULL DEFAULT 0,
+    [blnGLLRFinMultiCompany] bit NULL DEFAULT 0,
+    [blnGLLRTran] bit NULL DEFAULT 0,
+    [blnGLLRTranLedger] bit NULL DEFAULT 0,
+    [blnGLLRTranEntryType] bit NULL DEFAULT 0,
+    [blnGLLRTranTax] bit NULL DEFAULT 0,
+    [blnGLLRTranDocTran] bit NULL DEFAULT 0,
+    [blnGLLRBudgets] bit NULL DEFAULT 0,
+    [blnGLLRBudgetsAmounts] bit NULL DEFAULT 0,
+    [blnGLLRBudgetsCompIncome] bit NULL DEFAULT 0,
+    [blnGLLRBudgetsCompIncomeF] bit NULL DEFAULT 0,
+    [blnGLLRBudgetsCompBalSheet] bit NULL DEFAULT 0,
+    [blnGLLRDept] bit NULL DEFAULT 0,
+    [blnGLLRDeptBalSheetStd] bit NULL DEFAULT 0,
+    [blnGLLRDeptIncomeStd] bit NULL DEFAULT 0,
+    [blnGLLRDeptIncomeComp] bit NULL DEFAULT 0,
+    [blnGLLRDeptTrialBal] bit NULL DEFAULT 0,
+    [blnGLLRDeptLedger] bit NULL DEFAULT 0,
+    [blnGLLRDeptBudgetAmounts] bit NULL DEFAULT 0,
+    [blnGLLRDeptCompIncome] bit NULL DEFAULT 0,
+    [blnGLLRLists] bit NULL DEFAULT 0,
+    [blnGLLRListsAccounts] bit NULL DEFAULT 0,
+    [blnGLLRListsAccountSets] bit NULL DEFAULT 0,
+    [blnGLLRListsJournalCodes] bit NULL DEFAULT 0,
+    [blnGLCR] bit NULL DEFAULT 0,
+    [blnGLCRFin] bit NULL DEFAULT 0,
+    [blnGLCRFinIncome] bit NULL DEFAULT 0,
+    [blnGLCRFinIncomeMulti] bit NULL DEFAULT 0,
+    [blnGLCRTran] bit NULL DEFAULT 0,
+    [blnGLCRTranAlloc] bit NULL DEFAULT 0,
+    [blnGLCRTranAllocMissing] bit NULL DEFAULT 0,
+    [blnGLCRBudget] bit NULL DEFAULT 0,
+    [blnGLCRBudgetCompBudget] bit NULL DEFAULT 0,
+    [blnGLCRLists] bit NULL DEFAULT 0,
+    [blnGLCRListsProfitCenters] bit NULL DEFAULT 0,
+    [blnAPPR] bit NULL DEFAULT 0,
+    [blnAPPRFin] bit NULL DEFAULT 0,
+    [blnAPPRFinVendorAged] bit NULL DEFAULT 0,
+    [blnAPPRTran] bit NULL DEFAULT 0,
+    [blnAPPRTranVendorPurchases] bit NULL DEFAULT 0,
+    [blnAPPRTranPendingPurchaseOrders] bit NULL DEFAULT 0,
+    [blnAPPRTranPendingPurchaseReq] bit NULL DEFAULT 0,
+    [blnAPPRTranVendorTran] bit NULL DEFAULT 0,
+    [blnAPPRLists] bit NULL DEFAULT 0,
+    [blnAPPRListsVendors] bit NULL DEFAULT 0,
+    [blnAPPRListsContacts] bit NULL DEFAULT 0,
+    [blnARRR] bit NULL DEFAULT 0,
+    [blnARRRFin] bit NULL DEFAULT 0,
+    [blnARRRFinCustAged] bit NULL DEFAULT 0,
+    [blnARRRFinCallSheet] bit NULL DEFAULT 0,
+    [blnARRRFinCustStatements] bit NULL DEFAULT 0,
+    [blnARRRFinSalesStatements] bit NULL DEFAULT 0,
+    [blnARRRFinInvoiceGP] bit NULL DEFAULT 0,
+    [blnARRRFinCustProfiability] bit NULL DEFAULT 0,
+    [blnARRRFinCustSalesTargets] bit NULL DEFAULT 0,
+    [blnARRRFinCustSalesTrends] bit NULL DEFAULT 0,
+    [blnARRRFinSPPerf] bit NULL DEFAULT 0,
+    [blnARRRFinSPTargets] bit NULL DEFAULT 0,
+    [blnARRRTran] bit NULL DEFAULT 0,
+    [blnARRRTranCustSales] bit NULL DEFAULT 0,
+    [blnARRRTranSPSales] bit NULL DEFAULT 0,
+    [blnARRRTranSPMissing] bit NULL DEFAULT 0,
+    [blnARRRTranInvoiceDocs] bit NULL DEFAULT 0,
+    [blnARRRTranCashUp] bit NULL DEFAULT 0,
+    [blnARRRTranPendingSalesOrders] bit NULL DEFAULT 0,
+    [blnARRRTranClosedSalesOrders] bit NULL DEFAULT 0,
+    [blnARRRTranCredits] bit NULL DEFAULT 0,
+    [blnARRRTranCustTran] bit NULL DEFAULT 0,
+    [blnARRRTranOpenQuotes] bit NULL DEFAULT 0,
+    [blnARRRLists] bit NULL DEFAULT 0,
+    [blnARRRListsPricelist] bit NULL DEFAULT 0,
+    [blnARRRListsCustomers] bit NULL DEFAULT 0,
+    [blnARRRListsSalesPersons] bit NULL DEFAULT 0,
+    [blnARRRListsContactsList] bit NULL DEFAULT 0,
+    [blnIR] bit NULL DEFAULT 0,
+    [blnIRFin] bit NULL DEFAULT 0,
+    [blnIRFinInvAged] bit NULL DEFAULT 0,
+    [blnIRFinInvValuation] bit NULL DEFAULT 0,
+    [blnIRFinLocSum] bit NULL DEFAULT 0,
+    [blnIRFinInvLoc] bit NULL DEFAULT 0,
+    [blnIRFinQuantity] bit NULL DEFAULT 0,
+    [blnIRFinQuantityLoc] bit NULL DEFAULT 0,
+    [blnIRFinInvSalesTargets] bit NULL DEFAULT 0,
+    [blnIRTran] bit NULL DEFAULT 0,
+    [blnIRTranInvSales] bit NULL DEFAULT 0,
+    [blnIRTranInvTran] bit NULL DEFAULT 0,
+    [blnIRTranInvLedger] bit NULL DEFAULT 0,
+    [blnIRTranInvLedgerLoc] bit NULL DEFAULT 0,
+    [blnIRTranNegInvCorrections] bit NULL DEFAULT 0,
+    [blnIRTranPricelistChangeLog] bit NULL DEFAULT 0,
+    [blnIRTranSegInvMovement] bit NULL DEFAULT 0,
+    [blnIRTranSegInvSales] bit NULL DEFAULT 0,
+    [blnIRTranSerializedItemTracking] bit NULL DEFAULT 0,
+    [blnIRLists] bit NULL DEFAULT 0,
+    [blnIRListsPricing] bit NULL DEFAULT 0,
+    [blnIRListsInventory] bit NULL DEFAULT 0,
+    [blnIRListsStockCountSheets] bit NULL DEFAULT 0,
+    [blnIRListsAdjustments] bit NULL DEFAULT 0,
+    [blnWR] bit NULL DEFAULT 0,
+    [blnWROrders] bit NULL DEFAULT 0,
+    [blnWROrdersPendingPurchaseOrders] bit NULL DEFAULT 0,
+    [blnWROrdersPendingSalesOrders] bit NULL DEFAULT 0,
+    [blnPOSR] bit NULL DEFAULT 0,
+    [blnPOSRFin] bit NULL DEFAULT 0,
+    [blnPOSRFinDrawerClosing] bit NULL DEFAULT 0,
+    [blnPOSRFinCashierVariance] bit NULL DEFAULT 0,
+    [blnPOSRLists] bit NULL DEFAULT 0,
+    [blnPOSRListsCashDrawers] bit NULL DEFAULT 0,
+    [blnBR] bit NULL DEFAULT 0,
+    [blnBRProj] bit NULL DEFAULT 0,
+    [blnBRProjTender] bit NULL DEFAULT 0,
+    [blnBRProjAlloc] bit NULL DEFAULT 0,
+    [blnBRProjMissingAllow] bit NULL DEFAULT 0,
+    [blnBRProjSalesMatrix] bit NULL DEFAULT 0,
+    [blnBRProjPurchMatrix] bit NULL DEFAULT 0,
+    [blnBRProjCombinedMatrix] bit NULL DEFAULT 0,
+    [blnBRProjActvsBudget] bit NULL DEFAULT 0,
+    [blnBRAdmin] bit NULL DEFAULT 0,
+    [blnBRAdminHistory] bit NULL DEFAULT 0,
+    [blnSMSRLog] bit NULL DEFAULT 0,
+    [blnGLJournalReports] bit NULL DEFAULT 0,
+    [blnGLTransactionReports] bit NULL DEFAULT 0,
+    [blnAPPaymentsReports] bit NULL DEFAULT 0,
+    [blnAPTransactionsReports] bit NULL DEFAULT 0,
+    [blnARReceiptsReports] bit NULL DEFAULT 0,
+    [blnARTransactionsReports] bit NULL DEFAULT 0,
+    [blnISalesReports] bit NULL DEFAULT 0,
+    [blnITransactionsReports] bit NULL DEFAULT 0,
+    [blnSMSR] bit NULL DEFAULT 0,
+    [blnFHQCanApprove] bit NULL DEFAULT 0,
+    [blnFHQCreatePurchaseOrder] bit NULL DEFAULT 0,
+    [blnARViewMarginPercentage] bit NULL DEFAULT 0,
+    [blnAPPendingPayApprovals] bit NULL DEFAULT 0,
+    [blnGLLRTranCashBook] bit NULL DEFAULT 0,
+    [blnAPPRTranVendAccrual] bit NULL DEFAULT 0,
+    [blnIRListsItemWhereUsed] bit NULL DEFAULT 0,
+    [blnIRTranBillOfMaterials] bit NULL DEFAULT 0,
+    [blnAPBulkRFQ] bit NULL DEFAULT 0,
+    [blnInvProdSchedule] bit NULL DEFAULT 0,
+    [blnIRListsProductionSchedule] bit NULL DEFAULT 0,
+    [blnAPPRTranBulkRFQ] bit NULL DEFAULT 0,
+    [blnRecReceiptsReversal] bit NULL DEFAULT 0,
+    [blnARRRTranSalesSummary] bit NULL DEFAULT 0,
+    [blnDashMain] bit NULL DEFAULT 0,
+    [blnDashAR] bit NULL DEFAULT 0,
+    [blnARChangeCustOnSO] bit NULL DEFAULT 0,
+    [blnARChangeCustOnSQ] bit NULL DEFAULT 0,
+    [blnAPOrdersRemove] bit NULL DEFAULT 0,
+    [blnAPReqRemove] bit NULL DEFAULT 0,
+    [blnAROrdersRemove] bit NULL DEFAULT 0,
+    [blnARQuotesRemove] bit NULL DEFAULT 0,
+    [blnARCreditRequestsRemove] bit NULL DEFAULT 0,
+    [blnAPBlockTax] bit NULL DEFAULT 0,
+    [blnARBlockTax] bit NULL DEFAULT 0,
+    [blnAPBulkRFQRemove] bit NULL DEFAULT 0,
+    [blnARQuSysRemove] bit NULL DEFAULT 0,
+    [blnWHStPickRemove] bit NULL DEFAULT 0,
+    [blnWHRecRemove] bit NULL DEFAULT 0,
+    [blnWHShpRemove] bit NULL DEFAULT 0,
+    [blnWHContRemove] bit NULL DEFAULT 0,
+    [blnARMatrixType] bit NULL DEFAULT 0,
+    [blnARMatrixTypeEdit] bit NULL DEFAULT 0,
+    [blnARMatrixTypeRemove] bit NULL DEFAULT 0,
+    [blnIRTranInvEfficiency] bit NULL DEFAULT 0,
+    [blnInvLotNumExpiryDates] bit NULL DEFAULT 0,
+    [blnARRRTranMatrixTypeChangeLog] bit NULL DEFAULT 0,
+    [blnInvBulkLabelPrinting] bit NULL DEFAULT 0,
+    [bitInvVoucher] bit NULL DEFAULT 0,
+    [blnInvShowItemCost] bit NULL DEFAULT 0,
+    [bitInvWebstoreSync] bit NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [intARDept] int NULL,
+    [intAPDept] int NULL,
+    [bitARVoucerReprint] bit NULL DEFAULT 0,
+    [blnARChangeDocInfo] bit NULL DEFAULT 0,
+    [blnAPChangeDocInfo] bit NULL DEFAULT 0,
+    [blnFADepreciateAsset] bit NULL DEFAULT 0,
+    [blnFAAssets] bit NULL DEFAULT 0,
+    [blnFAAssetTypes] bit NULL DEFAULT 0,
+    [blnFADepreciationMethods] bit NULL DEFAULT 0,
+    [blnFACostTypes] bit NULL DEFAULT 0,
+    [blnFADisposalMethods] bit NULL DEFAULT 0,
+    [blnFAR] bit NULL DEFAULT 0,
+    [blnFARSummary] bit NULL DEFAULT 0,
+    [blnFARAssetListing] bit NULL DEFAULT 0,
+    [blnFARDisposals] bit NULL DEFAULT 0,
+    [blnFARDepreciationListing] bit NULL DEFAULT 0,
+    [blnFARAssetPurchases] bit NULL DEFAULT 0,
+    [blnFARAssetEfficiency] bit NULL DEFAULT 0,
+    [blnInvDimensions] bit NULL DEFAULT 0,
+    [blnInvValueBasedPrice] bit NULL DEFAULT 0,
+    [blnInvValueBasedPriceEdit] bit NULL DEFAULT 0,
+    [blnInvValueBasedPriceRemove] bit NULL DEFAULT 0,
+    [blnFARTran] bit NULL DEFAULT 0,
+    [blnFARLists] bit NULL DEFAULT 0,
+    [blnARSOAdjAllowed] bit NULL DEFAULT 0,
+    [blnARSQAdjAllowed] bit NULL DEFAULT 0,
+    [blnARFHQAdjAllowed] bit NULL DEFAULT 0,
+    [blnARCNAdjAllowed] bit NULL DEFAULT 0,
+    [blnARCRAdjAllowed] bit NULL DEFAULT 0,
+    [blnARCreditNotes] bit NULL DEFAULT 0,
+    [blnARChangeDept] bit NULL DEFAULT 0,
+    [blnAPInvoiceAdjAllowed] bit NULL DEFAULT 0,
+    [blnAPPOAdjAllowed] bit NULL DEFAULT 0,
+    [blnAPPRAdjAllowed] bit NULL DEFAULT 0,
+    [blnARChangeCenter] bit NULL DEFAULT 0,
+    [bitPOSEnableEditDiscount] bit NULL DEFAULT 0,
+    [blnPOSOrders] bit NULL DEFAULT 0,
+    [blnPOSQuotes] bit NULL DEFAULT 0,
+    [blnPOSConvertOrders] bit NULL DEFAULT 0,
+    [blnPOSConvertQuotes] bit NULL DEFAULT 0,
+    [blnPOSAuthPayByAccount] bit NULL DEFAULT 0,
+    [blnPOSAuthoriseRefunds] bit NULL DEFAULT 0,
+    [blnARCreditBlockSI] bit NULL DEFAULT 0,
+    [blnARCreditBlockSO] bit NULL DEFAULT 0,
+    [blnARDeliveryAdvice] bit NULL DEFAULT 0,
+    [blnARDeliveryAdviceRemove] bit NULL DEFAULT 0,
+    [blnInvCanChangeSellingPrice] bit NULL DEFAULT 0,
+    [blnARSalesPersonChangeApproval] bit NULL DEFAULT 0,
+    [blnIRFinInvCostAnalysis] bit NULL DEFAULT 0,
+    [blnMFWorkOrders] bit NULL DEFAULT 0,
+    [blnMFJobs] bit NULL DEFAULT 0,
+    [blnMFJobAdjustApproval] bit NULL DEFAULT 0,
+    [blnMFProductionSchedule] bit NULL DEFAULT 0,
+    [blnMFPostWIP] bit NULL DEFAULT 0,
+    [blnMFBillOfMaterial] bit NULL DEFAULT 0,
+    [blnMFBOMAdjustApproval] bit NULL DEFAULT 0,
+    [blnMFWorkCentres] bit NULL DEFAULT 0,
+    [blnMFLabour] bit NULL DEFAULT 0,
+    [blnMFMachinery] bit NULL DEFAULT 0,
+    [blnMFTransferJobs] bit NULL DEFAULT 0,
+    [blnMFR] bit NULL DEFAULT 0,
+    [blnMFRTran] bit NULL DEFAULT 0,
+    [blnMFRWorkInProgress] bit NULL DEFAULT 0,
+    [blnMFRProdVariance] bit NULL DEFAULT 0,
+    [blnMFRManVariance] bit NULL DEFAULT 0,
+    [blnMFRLists] bit NULL DEFAULT 0,
+    [blnMFRBillOfMaterial] bit NULL DEFAULT 0,
+    [blnMFRResource] bit NULL DEFAULT 0,
+    [blnMFRItemWhereUsed] bit NULL DEFAULT 0,
+    [blnMFRSerialLotOutOfSeq] bit NULL DEFAULT 0,
+    [blnMFRMRP] bit NULL DEFAULT 0,
+    [blnInvWorkOrder] bit NULL DEFAULT 0,
+    [blnInvIntReq] bit NULL DEFAULT 0,
+    [blnInvIssReq] bit NULL DEFAULT 0,
+    [blnARRRTranCustAccrual] bit NULL DEFAULT 0,
+    [blnARRRFinOrderStatement] bit NULL DEFAULT 0,
+    [blnIRListsInvIntReq] bit NULL DEFAULT 0,
+    [blnMFCloseJobs] bit NULL DEFAULT 0,
+    [blnFAAssetsDisposal] bit NULL DEFAULT 0,
+    [blnFAAssetsLocations] bit NULL DEFAULT 0,
+    [blnFARAssetRegister] bit NULL DEFAULT 0,
+    [blnDashAP] bit NULL DEFAULT 0,
+    [blnDashInventory] bit NULL DEFAULT 0,
+    [blnDashWarehouse] bit NULL DEFAULT 0,
+    [blnPOApprovalsSetup] bit NULL DEFAULT 0,
+    [blnApprovePurchaseOrders] bit NULL DEFAULT 0,
+    [blnMFRWCTransfer] bit NULL DEFAULT 0,
+    [blnInvCatMarginApproval] bit NULL DEFAULT 0,
+    [blnMobSa] bit NULL DEFAULT 0,
+    [blnMobSaOrdProcess] bit NULL DEFAULT 0,
+    [blnMobSaGeoTrack] bit NULL DEFAULT 0,
+    [blnMobPhDash] bit NULL DEFAULT 0,
+    [blnMobPhDashBankBal] bit NULL DEFAULT 0,
+    [blnMobPhDashSalesItemComp] bit NULL DEFAULT 0,
+    [blnMobPhDashSalesCustCat] bit NULL DEFAULT 0,
+    [blnMobPhDashOutCustCat] bit NULL DEFAULT 0,
+    [blnMobPhDashCustVendBal] bit NULL DEFAULT 0,
+    [blnMobPhDashInvQty] bit NULL DEFAULT 0,
+    [blnMobPhDashSalesPerf] bit NULL DEFAULT 0,
+    [blnMobPhPOApproval] bit NULL DEFAULT 0,
+    [blnMobPhDashTimesheet] bit NULL DEFAULT 0,
+    [blnBRProjClaimStmnt] bit NULL DEFAULT 0,
+    [blnARRRTranCancelSalesDocs] bit NULL DEFAULT 0,
+    [blnAREditDeliveryMethod] bit NULL DEFAULT 0,
+    [blnInvIsRepackaging] bit NULL DEFAULT 0,
+    [blnIRRepackaging] bit NULL DEFAULT 0,
+    [blnInvContractBilling] bit NULL DEFAULT 0,
+    [blnInvContractBillingType] bit NULL DEFAULT 0,
+    [blnInvProcessContractBilling] bit NULL DEFAULT 0,
+    [blnARRRecurringInvoice] bit NULL DEFAULT 0,
+    [blnARRContractExpiry] bit NULL DEFAULT 0,
+    [blnARRContractReconciliation] bit NULL DEFAULT 0,
+    [blnAPReOrders] bit NULL DEFAULT 0,
+    [blnARShipmentsAuditTrail] bit NULL DEFAULT 0,
+    [blnWHDelMethod] bit NULL DEFAULT 0,
+    [blnDashBusiness] bit NULL DEFAULT 0,
+    [blnIRTranLotNumMovement] bit NULL DEFAULT 0,
+    [blnBankManager] bit NULL DEFAULT 0,
+    [blnAPPRTranInvoiceDocs] bit NULL DEFAULT 0,
+    [blnMFRJobStatus] bit NULL DEFAULT 0,
+    [blnARSalesOrderEDI] bit NULL DEFAULT 0,
+    [blnInvWorkCentres] bit NULL DEFAULT 0,
+    [APGRVAdjustmentApproval] nvarchar(100) NULL,
+    [APReturnSelection] nvarchar(100) NULL,
+    [APReturnAdjustmentApproval] nvarchar(100) NULL,
+    [ARDAAdjustmentApproval] nvarchar(100) NULL,
+    [MFReverseJobs] nvarchar(100) NULL,
+    [MFReverseJobEditQty] nvarchar(100) NULL,
+    [blnIRFinInvBin] bit NULL DEFAULT 0,
+    [blnAPPriceChangeAllowed] bit NULL DEFAULT 0,
+    [blnGLMergeAccounts] bit NULL DEFAULT 0,
+    [blnARConfirmDeliveryAllowed] bit NULL DEFAULT 0,
+    [blnGLContracts] bit NULL DEFAULT 0,
+    [blnGLLRContracts] bit NULL DEFAULT 0,
+    [blnGLLRContractsMonthly] bit NULL DEFAULT 0,
+    [blnGLLRContractsIncomeStatement] bit NULL DEFAULT 0,
+    [blnAPBuyers] bit NULL DEFAULT 0,
+    [blnBRProjResources] bit NULL DEFAULT 0,
+    [blnBRProjFinInfo] bit NULL DEFAULT 0,
+    [blnBRProjChecklist] bit NULL DEFAULT 0,
+    [blnBRProjCashFlow] bit NULL DEFAULT 0,
+    [blnBinTransfer] bit NULL DEFAULT 0,
+    [blnAPVenReconTypes] bit NULL DEFAULT 0,
+    [blnAPVenRecon] bit NULL DEFAULT 0,
+    [blnAPVenReconWorksheet] bit NULL DEFAULT 0,
+    [blnARPODManagement] bit NULL DEFAULT 0,
+    [blnInvEmployee] bit NULL DEFAULT 0,
+    [blnAPSetupIRApprovers] bit NULL DEFAULT 0,
+    [blnApproveInventoryRequistion] bit NULL DEFAULT 0,
+    [blnIBTBranchTransOrder] bit NULL DEFAULT 0,
+    [blnIBTBranchTrans] bit NULL DEFAULT 0,
+    [blnIBTBranchTransReceipt] bit NULL DEFAULT 0,
+    [blnIBTGoodInTransitRpt] bit NULL DEFAULT 0,
+    [blnARSoftBOMConfiguration] bit NULL DEFAULT 0,
+    [dteCreated] datetime NULL,
+    [blnIRFinInvPurchaseTargets] bit NULL DEFAULT 0,
+    [blnAPPRBudOnPRApproval] bit NULL DEFAULT 0,
+    [blnAPBudgetAnalysis] bit NULL DEFAULT 0,
+    [blnMFBlockDesc] bit NULL DEFAULT 0,
+    [blnAPSetupPOApprovers] bit NULL DEFAULT 0,
+    [blnAPGRVAdjustmentApproval] bit NULL DEFAULT 0,
+    [blnAPReturnAdjustmentApproval] bit NULL DEFAULT 0,
+    [blnMFBOMItemCostsOnReport] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblUsers] PRIMARY KEY ([strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblUsersDocs] (
+    [strUserName] nvarchar(100) NOT NULL,
+    [strInvNumber] nvarchar(100) NULL,
+    [strSONumber] nvarchar(100) NULL,
+    [strQuoteNumber] nvarchar(100) NULL,
+    [strPINumber] nvarchar(100) NULL,
+    [strPONumber] nvarchar(100) NULL,
+    [strRCNumber] nvarchar(100) NULL,
+    [strDPNumber] nvarchar(100) NULL,
+    [strJENumber] nvarchar(100) NULL,
+    [strCNNumber] nvarchar(100) NULL,
+    [strDNNumber] nvarchar(100) NULL,
+    [strRQNumber] nvarchar(100) NULL,
+    [strQuSysNumber] nvarchar(100) NULL,
+    [strGRVNumber] nvarchar(100) NULL,
+    [strTKNumber] nvarchar(100) NULL,
+    [strSHNumber] nvarchar(100) NULL,
+    [strMSNumber] nvarchar(100) NULL,
+    [strCRNumber] nvarchar(100) NULL,
+    [strRFQNumber] nvarchar(100) NULL,
+    [strPSNumber] nvarchar(100) NULL,
+    [strDANumber] nvarchar(100) NULL,
+    [strWONumber] nvarchar(100) NULL,
+    [strJBNumber] nvarchar(100) NULL,
+    [strWPNumber] nvarchar(100) NULL,
+    [strIWONumber] nvarchar(100) NULL,
+    [strPYNumber] nvarchar(100) NULL,
+    [strCBNumber] nvarchar(100) NULL,
+    [strPRONumber] nvarchar(100) NULL,
+    [strBMNumber] nvarchar(100) NULL,
+    [dteUpdated] datetime NULL,
+    CONSTRAINT [PK_tblUsersDocs] PRIMARY KEY ([strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblUserDates] (
+    [strUserName] nvarchar(100) NOT NULL,
+    [bitGLAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitGLAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteGLEarliestDate] datetime NULL,
+    [bitAPAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitAPAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteAPEarliestDate] datetime NULL,
+    [bitARAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitARAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteAREarliestDate] datetime NULL,
+    [bitInvAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitInvAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteInvEarliestDate] datetime NULL,
+    [bitWHAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitWHAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteWHEarliestDate] datetime NULL,
+    [bitManAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitManAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteManEarliestDate] datetime NULL,
+    [bitPOSAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitPOSAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dtePOSEarliestDate] datetime NULL,
+    [bitFAAllowTransInFuture] bit NULL DEFAULT 0,
+    [bitFAAllowSessionInFuture] bit NULL DEFAULT 0,
+    [dteFAEarliestDate] datetime NULL,
+    CONSTRAINT [PK_tblUserDates] PRIMARY KEY ([strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblUsersSets] (
+    [strUserName] nvarchar(100) NOT NULL,
+    [strKey] nvarchar(100) NOT NULL,
+    [strSetting] nvarchar(max) NULL,
+    [intSetting] int NULL,
+    CONSTRAINT [PK_tblUsersSets] PRIMARY KEY ([strUserName], [strKey])
+)
+GO
+
+CREATE TABLE [dbo].[tblUserSession] (
+    [strUserName] nvarchar(100) NULL,
+    [uidSessionID] uniqueidentifier NULL,
+    [bitOfflineKey] bit NULL DEFAULT 0,
+    [strInstallKey] nvarchar(100) NULL,
+    [dteLogin] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDBHist] (
+    [dteLocal] datetime NULL,
+    [dteServer] datetime NULL,
+    [dteSession] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strMachineName] nvarchar(255) NULL,
+    [strProdID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblHistoryOn] (
+    [blnHistoryOn] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCoOptsN] (
+    [strStateProv] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strBusinessNo] nvarchar(100) NULL,
+    [strCheque] nvarchar(100) NULL,
+    [strCustomers] nvarchar(100) NULL,
+    [strVendors] nvarchar(100) NULL,
+    [strRecord] nvarchar(100) NULL,
+    [strOpen] nvarchar(100) NULL,
+    [strVendInv] nvarchar(100) NULL,
+    [strVoucher] nvarchar(100) NULL,
+    [strDepreciationMethod1] nvarchar(100) NULL,
+    [strDepreciationMethod2] nvarchar(100) NULL,
+    [strDepreciationMethod3] nvarchar(100) NULL,
+    [strDepreciationMethod4] nvarchar(100) NULL,
+    [strDepreciationMethod5] nvarchar(100) NULL,
+    [bitStateProvMandatory] bit NULL DEFAULT 0,
+    [bitPostalMandatory] bit NULL DEFAULT 0,
+    [bitBusinessNoMandatory] bit NULL DEFAULT 0,
+    [strContact] nvarchar(100) NULL,
+    [strContact2] nvarchar(100) NULL,
+    [strBuyoutCostEdit] nvarchar(100) NULL,
+    [strUnitCost] nvarchar(100) NULL,
+    [strAssetLocationLabel1] nvarchar(100) NULL,
+    [strAssetLocationLabel2] nvarchar(100) NULL,
+    [strAssetLocationLabel3] nvarchar(100) NULL,
+    [strRptProfitLossAfterTaxLabel] nvarchar(100) NULL,
+    [strRptProfitLossBeforeTaxLabel] nvarchar(100) NULL,
+    [strRptGrossProfitLabel] nvarchar(100) NULL,
+    [strRptOperatingProfitLabel] nvarchar(100) NULL,
+    [strCityProv] nvarchar(100) NULL,
+    [bitCityProvMandatory] bit NULL DEFAULT 0,
+    [strBuyer] nvarchar(100) NULL,
+    [dteUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCoOpts] (
+    [bitActivateProcessingDocument] bit NULL DEFAULT 0,
+    [bitAddSignature] bit NULL DEFAULT 0,
+    [bitAirAllowDocumentCrediting] bit NULL DEFAULT 0,
+    [bitAllowBin] bit NULL DEFAULT 0,
+    [bitAllowControlAccAP] bit NULL DEFAULT 0,
+    [bitAllowControlAccAR] bit NULL DEFAULT 0,
+    [bitAPDefDept] bit NULL DEFAULT 0,
+    [bitAPPmtRequiresApprovals] bit NULL DEFAULT 0,
+    [bitAPToMDaP] bit NULL DEFAULT 0,
+    [bitARAllowProcessTotal] bit NULL DEFAULT 0,
+    [bitARAutoPrintInv] bit NULL DEFAULT 0,
+    [bitARClearDocs] bit NULL DEFAULT 0,
+    [bitARCompoundedInt] bit NULL DEFAULT 0,
+    [bitARDefDept] bit NULL DEFAULT 0,
+    [bitARDefSP] bit NULL DEFAULT 0,
+    [bitARDelAdvSO] bit NULL DEFAULT 0,
+    [bitARDeliveryAdvice] bit NULL DEFAULT 0,
+    [bitARIncludeOpenOrdersInCreditLimit] bit NULL DEFAULT 0,
+    [bitARReceiptsOnSalesOrder] bit NULL DEFAULT 0,
+    [bitARSalesPersonLevel] bit NULL DEFAULT 0,
+    [bitARShowPricesDAPrint] bit NULL DEFAULT 0,
+    [bitARShowPricesDAProcess] bit NULL DEFAULT 0,
+    [bitARSplitPmtOnCOD] bit NULL DEFAULT 0,
+    [bitAutoApplyCreditNotes] bit NULL DEFAULT 0,
+    [bitAutoInvokeDA] bit NULL DEFAULT 0,
+    [bitAutoSMSInv] bit NULL DEFAULT 0,
+    [bitAutoSMSSO] bit NULL DEFAULT 0,
+    [bitBlockOnOverdueORDConvert] bit NULL DEFAULT 0,
+    [bitBlockOrigInvReprint] bit NULL DEFAULT 0,
+    [bitBlockOrigReceiptReprint] bit NULL DEFAULT 0,
+    [bitBranchTransferDefaultMethod] bit NULL DEFAULT 0,
+    [bitCenterBM] bit NULL DEFAULT 0,
+    [bitCentersStockCount] bit NULL DEFAULT 0,
+    [bitCreditRequestActive] bit NULL DEFAULT 0,
+    [bitCurrencyHasDecimal] bit NULL DEFAULT 0,
+    [bitCustStockCodes] bit NULL DEFAULT 0,
+    [bitDisableAirtime] bit NULL DEFAULT 0,
+    [bitDSAutoPrintInv] bit NULL DEFAULT 0,
+    [bitDSValidateDailySales] bit NULL DEFAULT 0,
+    [bitESDEanbled] bit NULL DEFAULT 0,
+    [bitHighPriority] bit NULL DEFAULT 0,
+    [bitInvAdjustWHTransferCost] bit NULL DEFAULT 0,
+    [bitInvEmpLevel] bit NULL DEFAULT 0,
+    [bitInvLotsOverUnder] bit NULL DEFAULT 0,
+    [bitInvPay] bit NULL DEFAULT 0,
+    [bitInvRec] bit NULL DEFAULT 0,
+    [bitInvSessOnly] bit NULL DEFAULT 0,
+    [bitIREmpMandatory] bit NULL DEFAULT 0,
+    [bitIREnforceSecurity] bit NULL DEFAULT 0,
+    [bitIRIssueToInvoice] bit NULL DEFAULT 0,
+    [bitIRNonBudgetApproval] bit NULL DEFAULT 0,
+    [bitIsCreditNoteApprovalsActivated] bit NULL DEFAULT 0,
+    [bitIsCustAttchEmailPassword] bit NULL DEFAULT 0,
+    [bitIsGeneralLedgerJournalApprovalsActivated] bit NULL DEFAULT 0,
+    [bitIsVendAttchEmailPassword] bit NULL DEFAULT 0,
+    [bitItemNumConvActive] bit NULL DEFAULT 0,
+    [bitJELinked] bit NULL DEFAULT 0,
+    [bitManOverUnder] bit NULL DEFAULT 0,
+    [bitManPromtekRead] bit NULL DEFAULT 0,
+    [bitManScaleRead] bit NULL DEFAULT 0,
+    [bitManStandardCost] bit NULL DEFAULT 0,
+    [bitNegInv] bit NULL DEFAULT 0,
+    [bitNegInvMovingAvg] bit NULL DEFAULT 0,
+    [bitNonIntegrated] bit NULL DEFAULT 0,
+    [bitOAuthEnable] bit NULL DEFAULT 0,
+    [bitOverCreditLimitConvert] bit NULL DEFAULT 0,
+    [bitPCAllocPerc] bit NULL DEFAULT 0,
+    [bitPCInvAdj] bit NULL DEFAULT 0,
+    [bitPCInvIssReq] bit NULL DEFAULT 0,
+    [bitPCJournal] bit NULL DEFAULT 0,
+    [bitPCRecPayJnl] bit NULL DEFAULT 0,
+    [bitPCSales] bit NULL DEFAULT 0,
+    [bitPOSEnableUDF] bit NULL DEFAULT 0,
+    [bitPOSEnableUpsell] bit NULL DEFAULT 0,
+    [bitProjBM] bit NULL DEFAULT 0,
+    [bitProjDelAdvice] bit NULL DEFAULT 0,
+    [bitProjInvAdj] bit NULL DEFAULT 0,
+    [bitProjInvIntReq] bit NULL DEFAULT 0,
+    [bitProjInvIssReq] bit NULL DEFAULT 0,
+    [bitProjInvRepack] bit NULL DEFAULT 0,
+    [bitProjJournal] bit NULL DEFAULT 0,
+    [bitProjMan] bit NULL DEFAULT 0,
+    [bitProjRecPayJnl] bit NULL DEFAULT 0,
+    [bitProjSales] bit NULL DEFAULT 0,
+    [bitPurchCostVar] bit NULL DEFAULT 0,
+    [bitQSUseMarkup] bit NULL DEFAULT 0,
+    [bitReadReceipt] bit NULL DEFAULT 0,
+    [bitSendDirect] bit NULL DEFAULT 0,
+    [bitSendOutlook] bit NULL DEFAULT 0,
+    [bitSessionFuture] bit NULL DEFAULT 0,
+    [bitSMSAuto] bit NULL DEFAULT 0,
+    [bitSMTPAuth] bit NULL DEFAULT 0,
+    [bitSMTPRequireSSL] bit NULL DEFAULT 0,
+    [bitSortInvDesc] bit NULL DEFAULT 0,
+    [bitStockTakeMethod] bit NULL DEFAULT 0,
+    [bitTrackBudgetsonPurchaseRequisitions] bit NULL DEFAULT 0,
+    [bitTransFuture] bit NULL DEFAULT 0,
+    [bitUDFinCat] bit NULL DEFAULT 0,
+    [bitUseCredit] bit NULL DEFAULT 0,
+    [bitWarnPurchOver] bit NULL DEFAULT 0,
+    [bitWHAutoAssignPT] bit NULL DEFAULT 0,
+    [bitWHAutoIssuePT] bit NULL DEFAULT 0,
+    [bitWHAutoPrintPT] bit NULL DEFAULT 0,
+    [bitWHRecSerialLotNum] bit NULL DEFAULT 0,
+    [bitWithholdingTaxAP] bit NULL DEFAULT 0,
+    [bitWithholdingTaxAR] bit NULL DEFAULT 0,
+    [blnARRequestVAT] bit NULL DEFAULT 0,
+    [blnIRApprovalsDocLimitEnable] bit NULL DEFAULT 0,
+    [blnIRApprovalsEmpLimitEnable] bit NULL DEFAULT 0,
+    [blnIRApprovalsEnable] bit NULL DEFAULT 0,
+    [blnPOApprovalsDocLimitEnable] bit NULL DEFAULT 0,
+    [blnPOApprovalsEnable] bit NULL DEFAULT 0,
+    [blnPOApprovalsVenLimitEnable] bit NULL DEFAULT 0,
+    [blnPROApprovalsPO] bit NULL DEFAULT 0,
+    [blnPROApprovalsPR] bit NULL DEFAULT 0,
+    [blnUsePOApprovals] bit NULL DEFAULT 0,
+    [decARMinValueForVAT] decimal(19,4) NULL DEFAULT 0,
+    [decCreditAmt] decimal(19,4) NULL DEFAULT 0,
+    [decCreditBlockSILimit] decimal(19,4) NULL DEFAULT 0,
+    [decCreditBlockSOLimit] decimal(19,4) NULL DEFAULT 0,
+    [decDimensionFactor] decimal(19,4) NULL DEFAULT 0,
+    [decIRDefaultDocLimit] decimal(19,4) NULL DEFAULT 0,
+    [decIRDefaultEmpLimit] decimal(19,4) NULL DEFAULT 0,
+    [decPODefaultDocLimit] decimal(19,4) NULL DEFAULT 0,
+    [decPODefaultVenLimit] decimal(19,4) NULL DEFAULT 0,
+    [decQSPct] decimal(19,4) NULL DEFAULT 0,
+    [decRecIntRate] decimal(19,4) NULL DEFAULT 0,
+    [decWarnPurchOverPerc] decimal(19,4) NULL DEFAULT 0,
+    [intAccrualProcess] int NULL,
+    [intAirProvider] int NULL,
+    [intAPAuthReq] int NULL,
+    [intAPCreateReturn] int NULL,
+    [intAppPassword] int NULL,
+    [intAPRefReq] int NULL,
+    [intARAuthReq] int NULL,
+    [intARConfirmDelDtOnSaleDoc] int NULL,
+    [intARCreateReturn] int NULL,
+    [intBlockOnOverdueINV] int NULL,
+    [intBlockOnOverdueORD] int NULL,
+    [intCapexBudgetForDept] int NULL,
+    [intCashStatus] int NULL,
+    [intCNReasonReq] int NULL,
+    [intDefUpdateBank] int NULL,
+    [intDepreciationCalculationMethod] int NULL,
+    [intGLMode] nvarchar(50) NULL,
+    [intGLRPJDepartmentReq] nvarchar(50) NULL,
+    [intGPCalcInvLevel] int NULL,
+    [intGPCalcLPP] int NULL,
+    [intManAuthReq] int NULL,
+    [intOverCreditLimit] int NULL,
+    [intPayCodeConSeg1CharCount] int NULL,
+    [intPayCodeConSeg2CharCount] int NULL,
+    [intPayCodeConvention] int NULL,
+    [intPayPeriod1] int NULL,
+    [intPayPeriod2] int NULL,
+    [intPayPeriod3] int NULL,
+    [intPDepartmentReq] int NULL,
+    [intPOSAuthReq] int NULL,
+    [intProcessDocs] int NULL,
+    [intRDepartmentReq] int NULL,
+    [intRecCodeConSeg1CharCount] int NULL,
+    [intRecCodeConSeg2CharCount] int NULL,
+    [intRecCodeConvention] int NULL,
+    [intRecPeriod1] int NULL,
+    [intRecPeriod2] int NULL,
+    [intRecPeriod3] int NULL,
+    [intRefChk] int NULL,
+    [intRefReq] int NULL,
+    [intReportTimeout] int NULL,
+    [intReportTimeoutVPN] int NULL,
+    [intReqPay] int NULL,
+    [intReqRec] int NULL,
+    [intSalesAccrualProcess] int NULL,
+    [intSalesPersonReq] int NULL,
+    [intSMTPPort] int NULL,
+    [intSOUnavailable] int NULL,
+    [intSpellMode] int NULL,
+    [intUserTrackingActivate] int NULL,
+    [intWHOverPicking] int NULL,
+    [strAirKey] nvarchar(100) NULL,
+    [strAirPassword] nvarchar(100) NULL,
+    [strAirURL] nvarchar(100) NULL,
+    [strAirUsername] nvarchar(100) NULL,
+    [strAppPassword] nvarchar(100) NULL,
+    [strAutoINV] nvarchar(100) NULL,
+    [strAutoQU] nvarchar(100) NULL,
+    [strAutoRQ] nvarchar(100) NULL,
+    [strAutoSMSInv] nvarchar(100) NULL,
+    [strAutoSMSQu] nvarchar(100) NULL,
+    [strAutoSMSSO] nvarchar(100) NULL,
+    [strAutoSO] nvarchar(100) NULL,
+    [strClientID] nvarchar(100) NULL,
+    [strClientSecret] nvarchar(100) NULL,
+    [strCompCode] nvarchar(100) NULL,
+    [strDimUnitOfMeasure] nvarchar(100) NULL,
+    [strEmailFrom] nvarchar(255) NULL,
+    [strESDCountry] nvarchar(100) NULL,
+    [strManPromtekBinLoc] nvarchar(100) NULL,
+    [strManPromtekLoc] nvarchar(100) NULL,
+    [strManScaleFolder] nvarchar(100) NULL,
+    [strPalladiumFTPPassword] nvarchar(100) NULL,
+    [strPalladiumFTPPath] nvarchar(255) NULL,
+    [strPalladiumFTPUserId] nvarchar(100) NULL,
+    [strPayCodeConSeg1CharType] nvarchar(100) NULL,
+    [strPayCodeConSeg2CharType] nvarchar(100) NULL,
+    [strRecCodeConSeg1CharType] nvarchar(100) NULL,
+    [strRecCodeConSeg2CharType] nvarchar(100) NULL,
+    [strSMTP] nvarchar(100) NULL,
+    [strSMTPPwd] nvarchar(100) NULL,
+    [strSMTPUser] nvarchar(100) NULL,
+    [intAPOverReceiving] int NULL,
+    [intAPPartDeliveries] int NULL,
+    [intAPRefChk] int NULL,
+    [intDecimalQuantity] int NULL,
+    [intProcessDocsP] int NULL,
+    [strAirAccNo] nvarchar(100) NULL,
+    [strAutoPI] nvarchar(100) NULL,
+    [strAutoPO] nvarchar(100) NULL,
+    [strFHQPricelist] nvarchar(100) NULL,
+    [bitAPAllowProcessTotal] bit NULL DEFAULT 0,
+    [bitAPAutoPrintInv] bit NULL DEFAULT 0,
+    [bitAPClearDocs] bit NULL DEFAULT 0,
+    [bitAutoInvokeGRV] bit NULL DEFAULT 0,
+    [butAutoSMSQu] bit NULL DEFAULT 0,
+    [bitBlockDesc] bit NULL DEFAULT 0,
+    [bitBlockDescP] bit NULL DEFAULT 0,
+    [bitBlockUnit] bit NULL DEFAULT 0,
+    [bitBlockUnitP] bit NULL DEFAULT 0,
+    [bitCentersPOS] bit NULL DEFAULT 0,
+    [bitFHQRequireApproval] bit NULL DEFAULT 0,
+    [bitGRVBlindReceive] bit NULL DEFAULT 0,
+    [bitInvExtDescOnCR] bit NULL DEFAULT 0,
+    [bitInvExtDescOnPI] bit NULL DEFAULT 0,
+    [bitInvExtDescOnPO] bit NULL DEFAULT 0,
+    [bitInvExtDescOnPQ] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSFHQ] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSI] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSO] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSQ] bit NULL DEFAULT 0,
+    [bitInvImgOnCR] bit NULL DEFAULT 0,
+    [bitInvImgOnPI] bit NULL DEFAULT 0,
+    [bitInvImgOnPO] bit NULL DEFAULT 0,
+    [bitInvImgOnPQ] bit NULL DEFAULT 0,
+    [bitInvImgOnSFHQ] bit NULL DEFAULT 0,
+    [bitInvImgOnSI] bit NULL DEFAULT 0,
+    [bitInvImgOnSO] bit NULL DEFAULT 0,
+    [bitInvImgOnSQ] bit NULL DEFAULT 0,
+    [bitNonIntegratedChanged] bit NULL DEFAULT 0,
+    [bitPCPurch] bit NULL DEFAULT 0,
+    [bitPOSEnableCenters] bit NULL DEFAULT 0,
+    [bitProjAllowPostInactive] bit NULL DEFAULT 0,
+    [bitProjFHQuotes] bit NULL DEFAULT 0,
+    [bitProjGRV] bit NULL DEFAULT 0,
+    [bitProjPurch] bit NULL DEFAULT 0,
+    [bitVendStockCodes] bit NULL DEFAULT 0,
+    [bitWHAutoPrintInv] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSOpts] (
+    [bitDisablePOS] bit NULL DEFAULT 0,
+    [bitAllowDisc] bit NULL DEFAULT 0,
+    [bitAllowAcctSales] bit NULL DEFAULT 0,
+    [bitAllowReturns] bit NULL DEFAULT 0,
+    [bitAllowVoids] bit NULL DEFAULT 0,
+    [intPOSPrcOpts] int NULL,
+    [bitCashMode] bit NULL DEFAULT 0,
+    [strCustName] nvarchar(255) NULL,
+    [bitWarn] bit NULL DEFAULT 0,
+    [decWarnVal] decimal(19,4) NULL DEFAULT 0,
+    [bitReq] bit NULL DEFAULT 0,
+    [decReqVal] decimal(19,4) NULL DEFAULT 0,
+    [bitAllowCheque] bit NULL DEFAULT 0,
+    [bitAllowCC] bit NULL DEFAULT 0,
+    [bitAllowGC] bit NULL DEFAULT 0,
+    [bitAutoPrint] bit NULL DEFAULT 0,
+    [bitEmbeddedEnabled] bit NULL DEFAULT 0,
+    [strEmbFlag] nvarchar(100) NULL,
+    [intEmbBarSt] int NULL,
+    [intEmbBarEnd] int NULL,
+    [intEmbType] int NULL,
+    [intEmbQtySt] int NULL,
+    [intEmbQtyEnd] int NULL,
+    [intEmbQtyDec] int NULL,
+    [intEmbPriceSt] int NULL,
+    [intEmbPriceEnd] int NULL,
+    [intEmbPriceDec] int NULL,
+    [bitDCRounding] bit NULL DEFAULT 0,
+    [decDCRounding] decimal(19,4) NULL DEFAULT 0,
+    [intRefReq] int NULL,
+    [intProcessingMode] int NULL,
+    [intCNReasonReq] int NULL,
+    [bitReturnsRequireInvoice] bit NULL DEFAULT 0,
+    [bitTouchscreenPOS] bit NULL DEFAULT 0,
+    [bitPOSAIBC] bit NULL DEFAULT 0,
+    [strPosPricelist] nvarchar(100) NULL,
+    [bitUsePosPricelist] bit NULL DEFAULT 0,
+    [bitActivateERPIntegration] bit NULL DEFAULT 0,
+    [bitERPAR] bit NULL DEFAULT 0,
+    [bitERPPOS] bit NULL DEFAULT 0,
+    [strERPSystem] nvarchar(100) NULL,
+    [strERPURL] nvarchar(100) NULL,
+    [strERPUser] nvarchar(100) NULL,
+    [strERPPassword] nvarchar(100) NULL,
+    [dteLastUpdatedSynchTime] datetime NULL,
+    [intNumberOfHoursFromLastSynch] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCompany] (
+    [strName] nvarchar(255) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strCountry] nvarchar(100) NULL,
+    [strCountryCode] nvarchar(100) NULL,
+    [bitDisplayLogo] bit NULL DEFAULT 0,
+    [dteEarliestTran] datetime NULL,
+    [dteLYEnded] datetime NULL,
+    [dteLYStarted] datetime NULL,
+    [dtePeriodClose] datetime NULL,
+    [dteYearEnds] datetime NULL,
+    [dteYearStarts] datetime NULL,
+    [imgLogo] varbinary(max) NULL,
+    [strPhone1] nvarchar(100) NULL,
+    [strPhone2] nvarchar(100) NULL,
+    [strFax] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strCK] nvarchar(100) NULL,
+    [strVAT] nvarchar(100) NULL,
+    [strCoSerial] nvarchar(100) NULL,
+    [strCloudUsername] nvarchar(100) NULL,
+    [strCloudPassword] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCountries] (
+    [strCountryCode] nvarchar(10) NOT NULL,
+    [strCountryName] nvarchar(255) NULL,
+    [strDisplayName] nvarchar(255) NULL,
+    [strTelCode] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblCountries] PRIMARY KEY ([strCountryCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblSMSControl] (
+    [strCountryTelCode] nvarchar(100) NULL,
+    [lngReceiveID] bigint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSMSMessages] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strCellNumber] nvarchar(100) NULL,
+    [strMessage] nvarchar(max) NULL,
+    [strSentBy] nvarchar(100) NULL,
+    [dteEntered] datetime NULL,
+    [dteSent] datetime NULL,
+    [strServerID] nvarchar(100) NULL,
+    [bitProcessed] bit NULL DEFAULT 0,
+    [bitReply] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblSMSMessages] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblReminders] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strMessage] nvarchar(max) NULL,
+    [dteNextSend] datetime NULL,
+    [intFreq] int NULL,
+    CONSTRAINT [PK_tblReminders] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblDepartments] (
+    [intDept] int NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblDepartments] PRIMARY KEY ([intDept])
+)
+GO
+
+CREATE TABLE [dbo].[tblJournal] (
+    [lngJourID] bigint IDENTITY(1,1) NOT NULL,
+    [bitIstobeReversed] bit NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
+    [dteReverseDate] datetime NULL,
+    [intEntryType] int NULL,
+    [intModule] int NULL,
+    [strComment] nvarchar(max) NULL,
+    [strSource] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblJournal] PRIMARY KEY ([lngJourID])
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalLY] (
+    [lngJourID] bigint NOT NULL,
+    [bitIstobeReversed] bit NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
+    [dteReverseDate] datetime NULL,
+    [intEntryType] int NULL,
+    [intModule] int NULL,
+    [strComment] nvarchar(max) NULL,
+    [strSource] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblJournalLY] PRIMARY KEY ([lngJourID])
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalHist] (
+    [lngJourID] bigint NOT NULL,
+    [bitIstobeReversed] bit NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
+    [dteReverseDate] datetime NULL,
+    [intEntryType] int NULL,
+    [intModule] int NULL,
+    [strComment] nvarchar(max) NULL,
+    [strSource] nvarchar(100) NULL,
+    [uidYearID] uniqueidentifier NULL,
+    CONSTRAINT [PK_tblJournalHist] PRIMARY KEY ([lngJourID])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendors] (
+    [strVendName] nvarchar(255) NOT NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strPhone] nvarchar(100) NULL,
+    [strCellPhone] nvarchar(100) NULL,
+    [strFax] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strVAT] nvarchar(100) NULL,
+    [strCK] nvarchar(100) NULL,
+    [decBalDue] decimal(19,4) NULL DEFAULT 0,
+    [decYTDPurch] decimal(19,4) NULL DEFAULT 0,
+    [decOpenOrders] decimal(19,4) NULL DEFAULT 0,
+    [intDelMethod] int NULL,
+    [bitInventoryVendor] bit NULL DEFAULT 0,
+    [bitExpenseVendor] bit NULL DEFAULT 0,
+    [intExpAcct] nvarchar(50) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteLastUpdated] datetime NULL,
+    [strContact] nvarchar(100) NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [dteSince] datetime NULL,
+    [strNotes] nvarchar(max) NULL,
+    [uID] uniqueidentifier NULL,
+    [strVendDesc] nvarchar(255) NULL,
+    [strCountry] nvarchar(100) NULL,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [decBalDueF] decimal(19,4) NULL DEFAULT 0,
+    [decYTDPurchF] decimal(19,4) NULL DEFAULT 0,
+    [decOpenOrdersF] decimal(19,4) NULL DEFAULT 0,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [strVendCategory] nvarchar(100) NULL,
+    [strCountryCode] nvarchar(100) NULL,
+    [strTenderType] nvarchar(100) NULL,
+    [decTradeDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [bitWithholdTax] bit NULL DEFAULT 0,
+    [strWithholdTaxCode] nvarchar(100) NULL,
+    [bitInvWorkflowNew] bit NULL DEFAULT 0,
+    [bitInvWorkflowGRV] bit NULL DEFAULT 0,
+    [bitInvWorkflowPO] bit NULL DEFAULT 0,
+    [strWebsite] nvarchar(100) NULL,
+    [strBuyerName] nvarchar(255) NULL,
+    [intGLNumberAP] nvarchar(50) NULL,
+    [intGLNumberPrePay] nvarchar(50) NULL,
+    [strDocPassword] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblVendors] PRIMARY KEY ([strVendName])
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomers] (
+    [strCustName] nvarchar(255) NOT NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strPhone] nvarchar(100) NULL,
+    [strCellPhone] nvarchar(100) NULL,
+    [strFax] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strVAT] nvarchar(100) NULL,
+    [strCK] nvarchar(100) NULL,
+    [decBalDue] decimal(19,4) NULL DEFAULT 0,
+    [decYTDPurch] decimal(19,4) NULL DEFAULT 0,
+    [decOpenOrders] decimal(19,4) NULL DEFAULT 0,
+    [intDelMethod] int NULL,
+    [strContact] nvarchar(100) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [dteSince] datetime NULL,
+    [strNotes] nvarchar(max) NULL,
+    [uID] uniqueidentifier NULL,
+    [strCustDesc] nvarchar(255) NULL,
+    [strCountry] nvarchar(100) NULL,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [decBalDueF] decimal(19,4) NULL DEFAULT 0,
+    [decYTDPurchF] decimal(19,4) NULL DEFAULT 0,
+    [decOpenOrdersF] decimal(19,4) NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [strCustCategory] nvarchar(100) NULL,
+    [strCountryCode] nvarchar(100) NULL,
+    [strTenderType] nvarchar(100) NULL,
+    [decTradeDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [bitWithholdTax] bit NULL DEFAULT 0,
+    [strWithholdTaxCode] nvarchar(100) NULL,
+    [bitCreditCtrl] bit NULL DEFAULT 0,
+    [bitCreditHold] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitInvWorkflowDA] bit NULL DEFAULT 0,
+    [bitInvWorkflowNew] bit NULL DEFAULT 0,
+    [bitInvWorkflowSO] bit NULL DEFAULT 0,
+    [bitMatrixType] bit NULL DEFAULT 0,
+    [blnIsSynctwebstore] bit NULL DEFAULT 0,
+    [decCreditLimit] decimal(19,4) NULL DEFAULT 0,
+    [decCreditLimitOverride] decimal(19,4) NULL DEFAULT 0,
+    [decIntRate] decimal(19,4) NULL DEFAULT 0,
+    [decTotal] nvarchar(100) NULL,
+    [dteCreditLimitExpiryDate] datetime NULL,
+    [dteUpdated] datetime NULL,
+    [imgPicture] varbinary(max) NULL,
+    [intGLNumberAR] nvarchar(50) NULL,
+    [intGLNumberDeposit] nvarchar(50) NULL,
+    [intNAPrintMethod] int NULL,
+    [intPartialBackorders] int NULL,
+    [strContact2] nvarchar(100) NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [strDocPassword] nvarchar(100) NULL,
+    [strEmailInv] nvarchar(255) NULL,
+    [strEmailOso] nvarchar(255) NULL,
+    [strEmailStat] nvarchar(255) NULL,
+    [strFacebook] nvarchar(100) NULL,
+    [strField13] nvarchar(100) NULL,
+    [strField14] nvarchar(100) NULL,
+    [strField15] nvarchar(100) NULL,
+    [strField16] nvarchar(100) NULL,
+    [strField17] nvarchar(100) NULL,
+    [strField18] nvarchar(100) NULL,
+    [strINVFormDocName] nvarchar(255) NULL,
+    [strKenyaCustPin] nvarchar(100) NULL,
+    [strLinkedIn] nvarchar(100) NULL,
+    [strMatrixType] nvarchar(100) NULL,
+    [strORDFormDocName] nvarchar(255) NULL,
+    [strParentCust] nvarchar(100) NULL,
+    [strPricelist] nvarchar(100) NULL,
+    [strRSTTerminalSync] nvarchar(100) NULL,
+    [strSuburb] nvarchar(100) NULL,
+    [strValueBased] nvarchar(100) NULL,
+    [strWebsite] nvarchar(100) NULL,
+    [strWebstoreEmail] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblCustomers] PRIMARY KEY ([strCustName])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsSec] (
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [strUserName] nvarchar(100) NOT NULL,
+    CONSTRAINT [PK_tblAccountsSec] PRIMARY KEY ([intGLNumber], [strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblCurrency] (
+    [strCurrency] nvarchar(10) NOT NULL,
+    [strCurrName] nvarchar(255) NULL,
+    [strCurrSymbol] nvarchar(10) NULL,
+    [bitTrailingSymb] bit NULL DEFAULT 0,
+    [strThousSymb] nvarchar(5) NULL,
+    [strDecSymb] nvarchar(5) NULL,
+    [intDecimals] tinyint NULL,
+    [strCentsName] nvarchar(100) NULL,
+    [bitHome] bit NULL DEFAULT 0,
+    [decExcRate] decimal(19,6) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCurrency] PRIMARY KEY ([strCurrency])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccounts] (
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intAccType] int NULL,
+    [intGroupCode] int NULL,
+    [intAccClass] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalance] decimal(19,4) NULL DEFAULT 0,
+    [bitBank] bit NULL DEFAULT 0,
+    [bitRecon] bit NULL DEFAULT 0,
+    [bitInventory] bit NULL DEFAULT 0,
+    [bitBudget] bit NULL DEFAULT 0,
+    [bitUsed] bit NULL DEFAULT 0,
+    [bitUsedLY] bit NULL DEFAULT 0,
+    [bitLinkREarnings] bit NULL DEFAULT 0,
+    [bitLinkCEarnings] bit NULL DEFAULT 0,
+    [bitLinkAP] bit NULL DEFAULT 0,
+    [bitLinkPurDisc] bit NULL DEFAULT 0,
+    [bitLinkAR] bit NULL DEFAULT 0,
+    [bitLinkSalesDisc] bit NULL DEFAULT 0,
+    [bitLinkAssCosts] bit NULL DEFAULT 0,
+    [bitLinkAdjWriteOff] bit NULL DEFAULT 0,
+    [bitIsLinkedAccount] bit NULL DEFAULT 0,
+    [bitDefBank] bit NULL DEFAULT 0,
+    [bitLinkDeposit] bit NULL DEFAULT 0,
+    [bitLinkPrePay] bit NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [bitLinkExc] bit NULL DEFAULT 0,
+    [bitAllowCenters] bit NULL DEFAULT 0,
+    [intCheqNumber] bigint NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [decOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [bitLinkGRV] bit NULL DEFAULT 0,
+    [bitLinkAddCost] bit NULL DEFAULT 0,
+    [bitLinkDelAdvice] bit NULL DEFAULT 0,
+    [bitLinkWIP] bit NULL DEFAULT 0,
+    [bitLinkManStandardCost] bit NULL DEFAULT 0,
+    [bitLinkGoodsInTransit] bit NULL DEFAULT 0,
+    [bitLinkAPVendMast] bit NULL DEFAULT 0,
+    [bitLinkPrepayVendMast] bit NULL DEFAULT 0,
+    [bitLinkARCustMast] bit NULL DEFAULT 0,
+    [bitLinkDepositCustMast] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAccounts] PRIMARY KEY ([intGLNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblDimensionProfiles] (
+    [strDimProCode] nvarchar(50) NOT NULL,
+    [strDescription] nvarchar(255) NULL,
+    [bitAutoInvoke] bit NULL DEFAULT 0,
+    [intRoundingDecimals] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblDimensionProfiles] PRIMARY KEY ([strDimProCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblDimProLines] (
+    [strDimProCode] nvarchar(50) NOT NULL,
+    [intLineNo] int NOT NULL,
+    [strLineDesc] nvarchar(255) NULL,
+    [decDefaultValue] decimal(19,4) NULL DEFAULT 0,
+    [bitReadOnly] bit NULL DEFAULT 0,
+    [bitVisible] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblDimProLines] PRIMARY KEY ([strDimProCode], [intLineNo])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvCat] (
+    [strCategory] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [decMinMarginPerc] decimal(19,4) NULL DEFAULT 0,
+    [bitUseMinMarginPerc] bit NULL DEFAULT 0,
+    [intAlertOnMinMarginPerc] int NULL,
+    [strCatDesc] nvarchar(255) NULL,
+    [bitDefault] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvCat] PRIMARY KEY ([strCategory])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvCatSec] (
+    [strCategory] nvarchar(50) NOT NULL,
+    [strUserName] nvarchar(100) NOT NULL,
+    CONSTRAINT [PK_tblInvCatSec] PRIMARY KEY ([strCategory], [strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblInv] (
+    [strPartNumber] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [strCategory] nvarchar(100) NULL,
+    [strAcctSet] nvarchar(100) NULL,
+    [intExpAcct] nvarchar(100) NULL,
+    [decCostOnPO] decimal(19,4) NULL DEFAULT 0,
+    [bitUseLPPOnPO] bit NULL DEFAULT 0,
+    [intReorderQty] int NULL,
+    [strBuyUnit] nvarchar(100) NULL,
+    [strStockUnit] nvarchar(100) NULL,
+    [decBuyToStock] decimal(19,4) NULL DEFAULT 0,
+    [bitAllowPriceChg] bit NULL DEFAULT 0,
+    [dteDateLastSale] datetime NULL,
+    [dteLastPurchase] datetime NULL,
+    [decLastPPUnit] decimal(19,4) NULL DEFAULT 0,
+    [dteLastUpdated] datetime NULL,
+    [bitUseBOM] bit NULL DEFAULT 0,
+    [intBOMQty] int NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [decSumAvail] decimal(19,4) NULL DEFAULT 0,
+    [decSumAlloc] decimal(19,4) NULL DEFAULT 0,
+    [decSumOnHand] decimal(19,4) NULL DEFAULT 0,
+    [decSumValue] decimal(19,4) NULL DEFAULT 0,
+    [decSumOnOrder] decimal(19,4) NULL DEFAULT 0,
+    [decSumOpenQty] decimal(19,4) NULL DEFAULT 0,
+    [decSumOpenValue] decimal(19,4) NULL DEFAULT 0,
+    [decSumValYearStart] decimal(19,4) NULL DEFAULT 0,
+    [decSumQtyYearStart] decimal(19,4) NULL DEFAULT 0,
+    [decSumAmtSoldYTD] decimal(19,4) NULL DEFAULT 0,
+    [decSumAmtSoldLY] decimal(19,4) NULL DEFAULT 0,
+    [decSumQtySoldYTD] decimal(19,4) NULL DEFAULT 0,
+    [decSumQtySoldLY] decimal(19,4) NULL DEFAULT 0,
+    [decSumCOGSYTD] decimal(19,4) NULL DEFAULT 0,
+    [decSumCOGSLY] decimal(19,4) NULL DEFAULT 0,
+    [intSumNumTransYTD] bigint NULL,
+    [intSumNumTransLY] bigint NULL,
+    [bitAutoBuild] bit NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strBarCode] nvarchar(100) NULL,
+    [decStandardCost] decimal(19,4) NULL DEFAULT 0,
+    [strBinLoc] nvarchar(100) NULL,
+    [bitItemNumConvUsed] bit NULL DEFAULT 0,
+    [strSellUnit] nvarchar(100) NULL,
+    [strSellStockUnit] nvarchar(100) NULL,
+    [decSellFromStock] decimal(19,4) NULL DEFAULT 0,
+    [strItemSegment1] nvarchar(100) NULL,
+    [strItemSegment2] nvarchar(100) NULL,
+    [strItemSegment3] nvarchar(100) NULL,
+    [strItemSegment4] nvarchar(100) NULL,
+    [strInvNumConv] nvarchar(100) NULL,
+    [bitInvSerialType] bit NULL DEFAULT 0,
+    [strInvSerialType] nvarchar(100) NULL,
+    [decRepairCharge] decimal(19,4) NULL DEFAULT 0,
+    [strBarCode2] nvarchar(100) NULL,
+    [bitVoucherEnabled] bit NULL DEFAULT 0,
+    [strVoucherCode] nvarchar(100) NULL,
+    [decDefSaleQty] decimal(19,4) NULL DEFAULT 0,
+    [strExtendedDesc] nvarchar(max) NULL,
+    [bitInvExtDescOnSI] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSO] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSQ] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSFHQ] bit NULL DEFAULT 0,
+    [bitInvExtDescOnCR] bit NULL DEFAULT 0,
+    [bitInvExtDescOnPI] bit NULL DEFAULT 0,
+    [bitInvExtDescOnPO] bit NULL DEFAULT 0,
+    [bitInvExtDescOnPQ] bit NULL DEFAULT 0,
+    [bitWebstoreItem] bit NULL DEFAULT 0,
+    [blnService] bit NULL DEFAULT 0,
+    [blnInactive] bit NULL DEFAULT 0,
+    [intGLAsset] nvarchar(100) NULL,
+    [intGLRevenue] nvarchar(100) NULL,
+    [intGLExpCOGS] nvarchar(100) NULL,
+    [intGLVariance] nvarchar(100) NULL,
+    [decMinMarginPerc] decimal(19,4) NULL DEFAULT 0,
+    [bitUseMinMarginPerc] bit NULL DEFAULT 0,
+    [intAlertOnMinMarginPerc] int NULL,
+    [bitAllowHyphens] bit NULL DEFAULT 0,
+    [bitSeg1Enabled] bit NULL DEFAULT 0,
+    [bitSeg1Checked] bit NULL DEFAULT 0,
+    [strSeg1Name] nvarchar(255) NULL,
+    [intSeg1Attribute] int NULL,
+    [intSeg1Places] int NULL,
+    [bitSeg2Enabled] bit NULL DEFAULT 0,
+    [bitSeg2Checked] bit NULL DEFAULT 0,
+    [strSeg2Name] nvarchar(255) NULL,
+    [intSeg2Attribute] int NULL,
+    [intSeg2Places] int NULL,
+    [bitSeg3Enabled] bit NULL DEFAULT 0,
+    [bitSeg3Checked] bit NULL DEFAULT 0,
+    [strSeg3Name] nvarchar(255) NULL,
+    [intSeg3Attribute] int NULL,
+    [intSeg3Places] int NULL,
+    [bitSeg4Enabled] bit NULL DEFAULT 0,
+    [bitSeg4Checked] bit NULL DEFAULT 0,
+    [strSeg4Name] nvarchar(255) NULL,
+    [intSeg4Attribute] int NULL,
+    [intSeg4Places] int NULL,
+    [bitDefault] bit NULL DEFAULT 0,
+    [bitMethod] bit NULL DEFAULT 0,
+    [intMin] int NULL,
+    [intMax] int NULL,
+    [intFormat] int NULL,
+    [bitPrintInv] bit NULL DEFAULT 0,
+    [bitTrackExpiryDate] bit NULL DEFAULT 0,
+    [intExpiryDateAuthGRV] int NULL,
+    [intExpiryDateAuthPI] int NULL,
+    [intExpiryDateAuthDN] int NULL,
+    [intExpiryDateAuthSI] int NULL,
+    [intExpiryDateAuthCN] int NULL,
+    [intExpiryDateAuthAD] int NULL,
+    [intExpiryDateAuthAS] int NULL,
+    [intExpiryDateAuthTR] int NULL,
+    [bitBCBreakdown] bit NULL DEFAULT 0,
+    [strBCFlag] nvarchar(100) NULL,
+    [bitBC1Enabled] bit NULL DEFAULT 0,
+    [strBC1Type] nvarchar(100) NULL,
+    [intBC1StartPos] tinyint NULL,
+    [intBC1EndPos] tinyint NULL,
+    [bitBC2Enabled] bit NULL DEFAULT 0,
+    [strBC2Type] nvarchar(100) NULL,
+    [intBC2StartPos] tinyint NULL,
+    [intBC2EndPos] tinyint NULL,
+    [bitBC3Enabled] bit NULL DEFAULT 0,
+    [strBC3Type] nvarchar(100) NULL,
+    [intBC3StartPos] tinyint NULL,
+    [intBC3EndPos] tinyint NULL,
+    [bitBC4Enabled] bit NULL DEFAULT 0,
+    [strBC4Type] nvarchar(100) NULL,
+    [intBC4StartPos] tinyint NULL,
+    [intBC4EndPos] tinyint NULL,
+    [bitBC5Enabled] bit NULL DEFAULT 0,
+    [strBC5Type] nvarchar(100) NULL,
+    [intBC5StartPos] tinyint NULL,
+    [intBC5EndPos] tinyint NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strWindow] nvarchar(100) NULL,
+    [strValue] nvarchar(100) NULL,
+    [decRetailValue] decimal(19,4) NULL DEFAULT 0,
+    [strVendorName] nvarchar(255) NULL,
+    [intDecimalQuantity] int NULL,
+    [decMovingAvgCost] decimal(19,4) NULL DEFAULT 0,
+    [strSubCategory] nvarchar(100) NULL,
+    [strSubCategoryGroup] nvarchar(100) NULL,
+    [bitOtherCmp] nvarchar(100) NULL,
+    [decSumManuf] decimal(19,4) NULL DEFAULT 0,
+    [decTransferOrder] decimal(19,4) NULL DEFAULT 0,
+    [decGoodsInTransit] decimal(19,4) NULL DEFAULT 0,
+    [strUnitOfMeasure] nvarchar(100) NULL,
+    [strDimProCode] nvarchar(100) NULL,
+    [strRSTTerminalSync] nvarchar(100) NULL,
+    [decMass] decimal(19,4) NULL DEFAULT 0,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [decW] decimal(19,4) NULL DEFAULT 0,
+    [decH] decimal(19,4) NULL DEFAULT 0,
+    [decD] decimal(19,4) NULL DEFAULT 0,
+    [decCube] decimal(19,4) NULL DEFAULT 0,
+    [decFactor] decimal(19,4) NULL DEFAULT 0,
+    [bitPrintComp] bit NULL DEFAULT 0,
+    [dteWebStoreItemUpdated] datetime NULL,
+    [bitPallet] bit NULL DEFAULT 0,
+    [strItemSegment] nvarchar(100) NULL,
+    [bitAutoBuildSameLoc] bit NULL DEFAULT 0,
+    [bitSumComp] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [bitAllowAdjustKitCompOnDoc] bit NULL DEFAULT 0,
+    [bitDimProPurchases] bit NULL DEFAULT 0,
+    [decMinimumOrderQuantity] decimal(19,4) NULL DEFAULT 0,
+    [strHSCode] nvarchar(100) NULL,
+    [strHSDesc] nvarchar(255) NULL,
+    [decEconomicOrderQty] decimal(19,4) NULL DEFAULT 0,
+    [decLastManCost] decimal(19,4) NULL DEFAULT 0,
+    [decOrderLeadTime] decimal(19,4) NULL DEFAULT 0,
+    [decMinimumLevel] decimal(19,4) NULL DEFAULT 0,
+    [decMaxLevel] decimal(19,4) NULL DEFAULT 0,
+    [strVendName] nvarchar(255) NULL,
+    [bitDimProSales] bit NULL DEFAULT 0,
+    [strBOMNotes] nvarchar(max) NULL,
+    [strInvWCCode] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strWIPDocID] nvarchar(100) NULL,
+    [bitInvExtDescOnBRQ] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInv] PRIMARY KEY ([strPartNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvExt] (
+    [strPartNumber] nvarchar(50) NOT NULL,
+    [strLocName] nvarchar(100) NOT NULL,
+    [strAcctSet] nvarchar(100) NULL,
+    [strBinLoc] nvarchar(100) NULL,
+    [decOnHand] decimal(19,4) NULL DEFAULT 0,
+    [decAlloc] decimal(19,4) NULL DEFAULT 0,
+    [decAvail] decimal(19,4) NULL DEFAULT 0,
+    [decOnOrder] decimal(19,4) NULL DEFAULT 0,
+    [decManuf] decimal(19,4) NULL DEFAULT 0,
+    [decValue] decimal(19,4) NULL DEFAULT 0,
+    [decOpenQty] decimal(19,4) NULL DEFAULT 0,
+    [decOpenValue] decimal(19,4) NULL DEFAULT 0,
+    [decMinimumLevel] decimal(19,4) NULL DEFAULT 0,
+    [decMaxLevel] decimal(19,4) NULL DEFAULT 0,
+    [intReorderPoint] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitDefault] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvExt] PRIMARY KEY ([strPartNumber], [strLocName])
+)
+GO
+
+CREATE TABLE [dbo].[tblPriceListsByDate] (
+    [uidPriceBasedID] uniqueidentifier NOT NULL,
+    [strPricelist] nvarchar(100) NULL,
+    [dteStartDate] datetime NULL,
+    [dteFinishDate] datetime NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblPriceListsByDate] PRIMARY KEY ([uidPriceBasedID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvPrice] (
+    [strPartNumber] nvarchar(50) NOT NULL,
+    [strPricelist] nvarchar(100) NOT NULL,
+    [uidPriceBasedID] uniqueidentifier NOT NULL,
+    [decSelling] decimal(19,4) NULL DEFAULT 0,
+    [decEstLocalCost] decimal(19,4) NULL DEFAULT 0,
+    [decEstImportCost] decimal(19,4) NULL DEFAULT 0,
+    [bitPromotionalPricing] bit NULL DEFAULT 0,
+    [dtePromotionalStartDate] datetime NULL,
+    [dtePromotionalEndDate] datetime NULL,
+    [decPromotionalPrice] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvPrice] PRIMARY KEY ([strPartNumber], [strPricelist], [uidPriceBasedID])
+)
+GO
+
+CREATE TABLE [dbo].[tblEmpItemBudgetDT] (
+    [strEmpNumber] nvarchar(50) NOT NULL,
+    [strPartNumber] nvarchar(50) NOT NULL,
+    [decBudgetQty] decimal(19,4) NULL DEFAULT 0,
+    [intBudgetFrequency] int NULL,
+    CONSTRAINT [PK_tblEmpItemBudgetDT] PRIMARY KEY ([strEmpNumber], [strPartNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvCust] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strPartNumber] nvarchar(50) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strItemCode] nvarchar(100) NULL,
+    [strItemDesc] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblInvCust] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvVend] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strPartNumber] nvarchar(50) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [strItemCode] nvarchar(100) NULL,
+    [strItemDesc] nvarchar(255) NULL,
+    [intWarrantyDays] int NULL,
+    [decPrice] decimal(19,4) NULL DEFAULT 0,
+    [bitPreferred] bit NULL DEFAULT 0,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLocalPrice] decimal(19,4) NULL DEFAULT 0,
+    [decLandedCostFactor] decimal(19,4) NULL DEFAULT 0,
+    [decPriceDisc] decimal(19,4) NULL DEFAULT 0,
+    [decOnHand] decimal(19,4) NULL DEFAULT 0,
+    [decAvail] decimal(19,4) NULL DEFAULT 0,
+    [bitOtherCmp] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblInvVend] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblDepreciationMethods] (
+    [strCode] nvarchar(100) NOT NULL,
+    [strDescription] nvarchar(255) NULL,
+    [intCalculationMethod] int NULL,
+    [decPercentage] decimal(19,4) NULL DEFAULT 0,
+    [intYears] int NULL,
+    [decIniPercentage] decimal(19,4) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblDepreciationMethods] PRIMARY KEY ([strCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblDepreciationMethodYears] (
+    [strCode] nvarchar(100) NOT NULL,
+    [intYearNumber] int NOT NULL,
+    [decPercentage] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblDepreciationMethodYears] PRIMARY KEY ([strCode], [intYearNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblDisposalMethods] (
+    [strCode] nvarchar(100) NOT NULL,
+    [lngID] bigint NULL,
+    [strDescription] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblDisposalMethods] PRIMARY KEY ([strCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblCostTypes] (
+    [strCode] nvarchar(100) NOT NULL,
+    [lngID] bigint NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strUOM] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCostTypes] PRIMARY KEY ([strCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetTypes] (
+    [strCode] nvarchar(100) NOT NULL,
+    [strDescription] nvarchar(255) NULL,
+    [intDepAccNo] nvarchar(100) NULL,
+    [intExpAccNo] nvarchar(100) NULL,
+    [intAssetAccNo] nvarchar(100) NULL,
+    [intRepairAccNo] nvarchar(100) NULL,
+    [strDepreciationCode1] nvarchar(100) NULL,
+    [blnUpdateGLCode1] bit NULL DEFAULT 0,
+    [strDepreciationCode2] nvarchar(100) NULL,
+    [blnUpdateGLCode2] bit NULL DEFAULT 0,
+    [strDepreciationCode3] nvarchar(100) NULL,
+    [blnUpdateGLCode3] bit NULL DEFAULT 0,
+    [strDepreciationCode4] nvarchar(100) NULL,
+    [blnUpdateGLCode4] bit NULL DEFAULT 0,
+    [strDepreciationCode5] nvarchar(100) NULL,
+    [blnUpdateGLCode5] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [blnNBVDisplay1] bit NULL DEFAULT 0,
+    [blnNBVDisplay2] bit NULL DEFAULT 0,
+    [blnNBVDisplay3] bit NULL DEFAULT 0,
+    [blnNBVDisplay4] bit NULL DEFAULT 0,
+    [blnNBVDisplay5] bit NULL DEFAULT 0,
+    [strProfitLossOnSaleAccNo] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblAssetTypes] PRIMARY KEY ([strCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssets] (
+    [strAssetCode] nvarchar(100) NOT NULL,
+    [strAssetDesc] nvarchar(255) NULL,
+    [strAssetTypeCode] nvarchar(100) NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [decQuantity] decimal(19,4) NULL DEFAULT 0,
+    [dteDepreciateFrom] datetime NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [strTagNumber] nvarchar(100) NULL,
+    [dteDisposalDate] datetime NULL,
+    [strDisposalCode] nvarchar(100) NULL,
+    [decDisposalAmount] decimal(19,4) NULL DEFAULT 0,
+    [strVendNumber] nvarchar(100) NULL,
+    [dtePurchaseDate] datetime NULL,
+    [strFinanceMethod] nvarchar(100) NULL,
+    [decIntRate] decimal(19,4) NULL DEFAULT 0,
+    [intPeriod] int NULL,
+    [strAccNumber] nvarchar(100) NULL,
+    [strCapexOrder] nvarchar(100) NULL,
+    [decPurchasePrice] decimal(19,4) NULL DEFAULT 0,
+    [decResidualValue] decimal(19,4) NULL DEFAULT 0,
+    [decInsuredValue] decimal(19,4) NULL DEFAULT 0,
+    [decSalvageValue] decimal(19,4) NULL DEFAULT 0,
+    [decReplacementValue] decimal(19,4) NULL DEFAULT 0,
+    [decDepreciableValue] decimal(19,4) NULL DEFAULT 0,
+    [decRevaluationValue] decimal(19,4) NULL DEFAULT 0,
+    [dteLastDeprecationDate] datetime NULL,
+    [decRemainingValue] decimal(19,4) NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitIsSubAsset] bit NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [bitIsRevaluationValueActive] bit NULL DEFAULT 0,
+    [decProfitOrLossOnSale] decimal(19,4) NULL DEFAULT 0,
+    [decOpeningAccumulatedDepreciation1] decimal(19,4) NULL DEFAULT 0,
+    [decOpeningAccumulatedDepreciation2] decimal(19,4) NULL DEFAULT 0,
+    [decOpeningAccumulatedDepreciation3] decimal(19,4) NULL DEFAULT 0,
+    [decOpeningAccumulatedDepreciation4] decimal(19,4) NULL DEFAULT 0,
+    [decOpeningAccumulatedDepreciation5] decimal(19,4) NULL DEFAULT 0,
+    [strBarCode] nvarchar(100) NULL,
+    [strVendorInvoiceNumber] nvarchar(100) NULL,
+    [strDepreciationCode1] nvarchar(100) NULL,
+    [strDepreciationCode2] nvarchar(100) NULL,
+    [strDepreciationCode3] nvarchar(100) NULL,
+    [strDepreciationCode4] nvarchar(100) NULL,
+    [strDepreciationCode5] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    CONSTRAINT [PK_tblAssets] PRIMARY KEY ([strAssetCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetF] (
+    [strAssetCode] nvarchar(100) NOT NULL,
+    [strFileName] nvarchar(255) NOT NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] bigint NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL,
+    CONSTRAINT [PK_tblAssetF] PRIMARY KEY ([strAssetCode], [strFileName])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetImg] (
+    [Image_ID] int IDENTITY(1,1) NOT NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [imgData] varbinary(max) NULL,
+    [bitDefaultImage] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAssetImg] PRIMARY KEY ([Image_ID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetLocationBuilding] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strBuildingName] nvarchar(255) NULL,
+    [strFloor] nvarchar(100) NULL,
+    [strRoom] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblAssetLocationBuilding] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetLocation] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [dteTransferDate] datetime NULL,
+    [strBuilding] nvarchar(100) NULL,
+    [strFloor] nvarchar(100) NULL,
+    [strRoom] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strCustodian] nvarchar(100) NULL,
+    [strContactNo] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [lngBuildingID] bigint NULL,
+    CONSTRAINT [PK_tblAssetLocation] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetRepairs] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [dteRepairDate] datetime NULL,
+    [strCostCode] nvarchar(100) NULL,
+    [strVendNumber] nvarchar(100) NULL,
+    [strInvPDocID] nvarchar(100) NULL,
+    [decCost] decimal(19,4) NULL DEFAULT 0,
+    [strAddInfo] nvarchar(max) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [intAssetCostType] int NULL,
+    CONSTRAINT [PK_tblAssetRepairs] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetUsage] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [intYear] int NULL,
+    [intMonth] int NULL,
+    [strUnit] nvarchar(100) NULL,
+    [decFrom] decimal(19,4) NULL DEFAULT 0,
+    [decTo] decimal(19,4) NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAssetUsage] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAssetsSub] (
+    [strAssetCode] nvarchar(100) NOT NULL,
+    [strSubAssetCode] nvarchar(100) NOT NULL,
+    CONSTRAINT [PK_tblAssetsSub] PRIMARY KEY ([strAssetCode], [strSubAssetCode])
+)
+GO
+
+CREATE TABLE [dbo].[tblDepreciationHistory] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [dteDepreciationDate] datetime NULL,
+    [decOtherValue1] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue2] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue3] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue4] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue5] decimal(19,4) NULL DEFAULT 0,
+    [intDeptCnt] int NULL,
+    CONSTRAINT [PK_tblDepreciationHistory] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsLegend] (
+    [intAccType] int NOT NULL,
+    [intGLNumberFrom] int NULL,
+    [intGLNumberTo] int NULL,
+    CONSTRAINT [PK_tblAccountsLegend] PRIMARY KEY ([intAccType])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsDept] (
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [intDept] int NOT NULL,
+    [strAcctDept] nvarchar(100) NULL,
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalance] decimal(19,4) NULL DEFAULT 0,
+    [bitBudget] bit NULL DEFAULT 0,
+    [bitUsed] bit NULL DEFAULT 0,
+    [bitUsedLY] bit NULL DEFAULT 0,
+    [decOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalanceF] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAccountsDept] PRIMARY KEY ([intGLNumber], [intDept])
+)
+GO
+
+CREATE TABLE [dbo].[tblCustPostDatedCheque] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strCustName] nvarchar(255) NULL,
+    [dteChequeDate] datetime NULL,
+    [strChequeNumber] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [dteDepositDate] datetime NULL,
+    [bitIsDeposited] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCustPostDatedCheque] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendPostDatedCheque] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strVendName] nvarchar(255) NULL,
+    [dteChequeDate] datetime NULL,
+    [strChequeNumber] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [dteDepositDate] datetime NULL,
+    [bitIsDeposited] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblVendPostDatedCheque] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblDocuments] (
+    [lngDocumentID] bigint IDENTITY(1,1) NOT NULL,
+    [strDocumentNumber] nvarchar(100) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strExtension] nvarchar(100) NULL,
+    [varFile] varbinary(max) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] bigint NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [intAttachOn] int NULL,
+    [bitItemLine] bit NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [bitPosted] bit NULL DEFAULT 0,
+    [bitIsSignature] bit NULL DEFAULT 0,
+    [strSignatureName] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblDocuments] PRIMARY KEY ([lngDocumentID])
+)
+GO
+
+CREATE TABLE [dbo].[tblGLSegmentSetup] (
+    [intSegmentSetupId] int IDENTITY(1,1) NOT NULL,
+    [intSegmentId] int NULL,
+    [strCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [bitIsPrimary] bit NULL DEFAULT 0,
+    [intAccType] int NULL,
+    [intAccClass] int NULL,
+    [intGroupCode] int NULL,
+    CONSTRAINT [PK_tblGLSegmentSetup] PRIMARY KEY ([intSegmentSetupId])
+)
+GO
+
+CREATE TABLE [dbo].[tblGLSegmentFormatSetup] (
+    [strGLAccountSegment] nvarchar(100) NOT NULL,
+    [strSeg1Name] nvarchar(255) NULL,
+    [intSeg1Format] int NULL,
+    [intSeg1Length] int NULL,
+    [strSeg2Name] nvarchar(255) NULL,
+    [intSeg2Format] int NULL,
+    [intSeg2Length] int NULL,
+    [strSeg3Name] nvarchar(255) NULL,
+    [intSeg3Format] int NULL,
+    [intSeg3Length] int NULL,
+    [strSeg4Name] nvarchar(255) NULL,
+    [intSeg4Format] int NULL,
+    [intSeg4Length] int NULL,
+    [strSeg5Name] nvarchar(255) NULL,
+    [intSeg5Format] int NULL,
+    [intSeg5Length] int NULL,
+    [strSeg6Name] nvarchar(255) NULL,
+    [intSeg6Format] int NULL,
+    [intSeg6Length] int NULL,
+    [strSeg7Name] nvarchar(255) NULL,
+    [intSeg7Format] int NULL,
+    [intSeg7Length] int NULL,
+    [strSeg8Name] nvarchar(255) NULL,
+    [intSeg8Format] int NULL,
+    [intSeg8Length] int NULL,
+    [strSeg9Name] nvarchar(255) NULL,
+    [intSeg9Format] int NULL,
+    [intSeg9Length] int NULL,
+    [strSeg10Name] nvarchar(255) NULL,
+    [intSeg10Format] int NULL,
+    [intSeg10Length] int NULL,
+    [bitIsUsed] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblGLSegmentFormatSetup] PRIMARY KEY ([strGLAccountSegment])
+)
+GO
+
+CREATE TABLE [dbo].[tblItemSegmentSetup] (
+    [intSegmentSetupId] int IDENTITY(1,1) NOT NULL,
+    [intSegmentId] int NULL,
+    [strCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strInvNumConv] nvarchar(100) NULL,
+    [strOldInvNumConv] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblItemSegmentSetup] PRIMARY KEY ([intSegmentSetupId])
+)
+GO
+
+CREATE TABLE [dbo].[tblItemSegmentFormatSetup] (
+    [strInvNumConv] nvarchar(100) NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intType] int NULL,
+    [bitAllowHyphens] bit NULL DEFAULT 0,
+    [bitSeg1Enabled] bit NULL DEFAULT 0,
+    [bitSeg1Checked] bit NULL DEFAULT 0,
+    [strSeg1Name] nvarchar(255) NULL,
+    [intSeg1Attribute] int NULL,
+    [intSeg1Places] int NULL,
+    [bitSeg2Enabled] bit NULL DEFAULT 0,
+    [bitSeg2Checked] bit NULL DEFAULT 0,
+    [strSeg2Name] nvarchar(255) NULL,
+    [intSeg2Attribute] int NULL,
+    [intSeg2Places] int NULL,
+    [bitSeg3Enabled] bit NULL DEFAULT 0,
+    [bitSeg3Checked] bit NULL DEFAULT 0,
+    [strSeg3Name] nvarchar(255) NULL,
+    [intSeg3Attribute] int NULL,
+    [intSeg3Places] int NULL,
+    [bitSeg4Enabled] bit NULL DEFAULT 0,
+    [bitSeg4Checked] bit NULL DEFAULT 0,
+    [strSeg4Name] nvarchar(255) NULL,
+    [intSeg4Attribute] int NULL,
+    [intSeg4Places] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitDefault] bit NULL DEFAULT 0,
+    [intNumberType] int NULL,
+    [strOldInvNumConv] nvarchar(100) NULL,
+    [intSeg4Type] int NULL,
+    [strSeg4StartAt] nvarchar(100) NULL,
+    [intSeg1Type] int NULL,
+    [strSeg1StartAt] nvarchar(100) NULL,
+    [intSeg2Type] int NULL,
+    [strSeg2StartAt] nvarchar(100) NULL,
+    [intSeg3Type] int NULL,
+    [strSeg3StartAt] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblItemSegmentFormatSetup] PRIMARY KEY ([strInvNumConv])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorRecon] (
+    [lngVenReconId] bigint IDENTITY(1,1) NOT NULL,
+    [strVendorNo] nvarchar(100) NULL,
+    [dteReconDate] datetime NULL,
+    [decLedgerBalance] decimal(19,4) NULL DEFAULT 0,
+    [decStatementBalance] decimal(19,4) NULL DEFAULT 0,
+    [strUserName] nvarchar(255) NULL,
+    [strComment] nvarchar(max) NULL,
+    [dteSystemDate] datetime NULL,
+    CONSTRAINT [PK_tblVendorRecon] PRIMARY KEY ([lngVenReconId])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorReconRE] (
+    [strREName] nvarchar(255) NOT NULL,
+    [strVendorNo] nvarchar(100) NULL,
+    [dteReconDate] datetime NULL,
+    [decLedgerBalance] decimal(19,4) NULL DEFAULT 0,
+    [decStatementBalance] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL,
+    [dteLastProcDate] datetime NULL,
+    [bitIsReconciled] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblVendorReconRE] PRIMARY KEY ([strREName])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorReconReasons] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strName] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblVendorReconReasons] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblAcctBudgets] (
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAcctBudgets] PRIMARY KEY ([intGLNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblBankRecAccts] (
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [intInterestRev] nvarchar(100) NULL,
+    [intInterestExp] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblBankRecAccts] PRIMARY KEY ([intGLNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblContractBillTypes] (
+    [strContBillType] nvarchar(100) NOT NULL,
+    [strContBillTypeDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [intChargeonFreq] int NULL,
+    [intChargeonFreqType] int NULL,
+    [intChargeonDay] int NULL,
+    [bitChargeImmediate] bit NULL DEFAULT 0,
+    [bitLimitOccourance] bit NULL DEFAULT 0,
+    [intLimitOccouranceTimes] int NULL,
+    [dteSystemDate] datetime NULL,
+    [dteActivateFrom] datetime NULL,
+    [dteTerminateOn] datetime NULL,
+    [lngID] bigint NULL,
+    CONSTRAINT [PK_tblContractBillTypes] PRIMARY KEY ([strContBillType])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvLocationBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strLocationName] nvarchar(255) NULL,
+    [strBinCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [decCapacity] decimal(19,4) NULL DEFAULT 0,
+    [strCapacityUnit] nvarchar(100) NULL,
+    [bitPickingBin] bit NULL DEFAULT 0,
+    [bitReceivingBin] bit NULL DEFAULT 0,
+    [bitProductionBin] bit NULL DEFAULT 0,
+    [bitStockingBin] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblInvLocationBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvBinExt] (
+    [strPartNumber] nvarchar(100) NOT NULL,
+    [strLocationName] nvarchar(255) NOT NULL,
+    [lngBinId] bigint NOT NULL,
+    [decAvail] decimal(19,4) NULL DEFAULT 0,
+    [decAlloc] decimal(19,4) NULL DEFAULT 0,
+    [decOnHand] decimal(19,4) NULL DEFAULT 0,
+    [decMaximumQty] decimal(19,4) NULL DEFAULT 0,
+    [bitAllowed] bit NULL DEFAULT 0,
+    [bitDefault] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvBinExt] PRIMARY KEY ([strPartNumber], [strLocationName], [lngBinId])
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerContacts] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [intJobTitle] bigint NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strTel] nvarchar(100) NULL,
+    [strFax] nvarchar(100) NULL,
+    [strCell] nvarchar(100) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [strFacebook] nvarchar(100) NULL,
+    [strLinkedIn] nvarchar(100) NULL,
+    [strSkype] nvarchar(100) NULL,
+    [imgPicture] varbinary(max) NULL,
+    CONSTRAINT [PK_tblCustomerContacts] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorContacts] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strName] nvarchar(255) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [intJobTitle] bigint NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strTel] nvarchar(100) NULL,
+    [strFax] nvarchar(100) NULL,
+    [strCell] nvarchar(100) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [strFacebook] nvarchar(100) NULL,
+    [strLinkedIn] nvarchar(100) NULL,
+    [strSkype] nvarchar(100) NULL,
+    [imgPicture] varbinary(max) NULL,
+    CONSTRAINT [PK_tblVendorContacts] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsLY] (
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intAccType] int NULL,
+    [intGroupCode] int NULL,
+    [intAccClass] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalance] decimal(19,4) NULL DEFAULT 0,
+    [bitBank] bit NULL DEFAULT 0,
+    [bitRecon] bit NULL DEFAULT 0,
+    [bitInventory] bit NULL DEFAULT 0,
+    [bitBudget] bit NULL DEFAULT 0,
+    [bitUsed] bit NULL DEFAULT 0,
+    [bitUsedLY] bit NULL DEFAULT 0,
+    [bitLinkREarnings] bit NULL DEFAULT 0,
+    [bitLinkCEarnings] bit NULL DEFAULT 0,
+    [bitLinkAP] bit NULL DEFAULT 0,
+    [bitLinkPurDisc] bit NULL DEFAULT 0,
+    [bitLinkAR] bit NULL DEFAULT 0,
+    [bitLinkSalesDisc] bit NULL DEFAULT 0,
+    [bitLinkAssCosts] bit NULL DEFAULT 0,
+    [bitLinkAdjWriteOff] bit NULL DEFAULT 0,
+    [bitIsLinkedAccount] bit NULL DEFAULT 0,
+    [bitDefBank] bit NULL DEFAULT 0,
+    [bitLinkDeposit] bit NULL DEFAULT 0,
+    [bitLinkPrePay] bit NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [bitLinkExc] bit NULL DEFAULT 0,
+    [bitAllowCenters] bit NULL DEFAULT 0,
+    [intCheqNumber] bigint NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [decOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [bitLinkGRV] bit NULL DEFAULT 0,
+    [bitLinkAddCost] bit NULL DEFAULT 0,
+    [bitLinkDelAdvice] bit NULL DEFAULT 0,
+    [bitLinkWIP] bit NULL DEFAULT 0,
+    [bitLinkManStandardCost] bit NULL DEFAULT 0,
+    [bitLinkGoodsInTransit] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAccountsLY] PRIMARY KEY ([intGLNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsHist] (
+    [uidYearID] uniqueidentifier NOT NULL,
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intAccType] int NULL,
+    [intGroupCode] int NULL,
+    [intAccClass] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalance] decimal(19,4) NULL DEFAULT 0,
+    [bitBank] bit NULL DEFAULT 0,
+    [bitRecon] bit NULL DEFAULT 0,
+    [bitInventory] bit NULL DEFAULT 0,
+    [bitBudget] bit NULL DEFAULT 0,
+    [bitUsed] bit NULL DEFAULT 0,
+    [bitUsedLY] bit NULL DEFAULT 0,
+    [bitLinkREarnings] bit NULL DEFAULT 0,
+    [bitLinkCEarnings] bit NULL DEFAULT 0,
+    [bitLinkAP] bit NULL DEFAULT 0,
+    [bitLinkPurDisc] bit NULL DEFAULT 0,
+    [bitLinkAR] bit NULL DEFAULT 0,
+    [bitLinkSalesDisc] bit NULL DEFAULT 0,
+    [bitLinkAssCosts] bit NULL DEFAULT 0,
+    [bitLinkAdjWriteOff] bit NULL DEFAULT 0,
+    [bitIsLinkedAccount] bit NULL DEFAULT 0,
+    [bitDefBank] bit NULL DEFAULT 0,
+    [bitLinkDeposit] bit NULL DEFAULT 0,
+    [bitLinkPrePay] bit NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [bitLinkExc] bit NULL DEFAULT 0,
+    [bitAllowCenters] bit NULL DEFAULT 0,
+    [intCheqNumber] bigint NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [decOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [bitLinkGRV] bit NULL DEFAULT 0,
+    [bitLinkAddCost] bit NULL DEFAULT 0,
+    [bitLinkDelAdvice] bit NULL DEFAULT 0,
+    [bitLinkWIP] bit NULL DEFAULT 0,
+    [bitLinkManStandardCost] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblAccountsHist] PRIMARY KEY ([uidYearID], [intGLNumber])
+)
+GO
+
+CREATE TABLE [dbo].[tblAcctHist] (
+    [uidYearID] uniqueidentifier NOT NULL,
+    [intFiscalYr] int NULL,
+    [dteYearStart] datetime NULL,
+    [dteYearEnd] datetime NULL,
+    CONSTRAINT [PK_tblAcctHist] PRIMARY KEY ([uidYearID])
+)
+GO
+
+-- ===========================================================================================
+-- 007 RennoLia: accounts, dimension profiles, inventory
+-- ===========================================================================================
+
+CREATE PROCEDURE [dbo].[GetAlltblAccounts]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.*, c.[strCurrName], c.[strCurrSymbol], c.[bitTrailingSymb], c.[strThousSymb], c.[strDecSymb], c.[intDecimals], c.[strCentsName], c.[bitHome]
+    FROM [dbo].[tblAccounts] a LEFT JOIN [dbo].[tblCurrency] c ON c.[strCurrency] = a.[strCurrency]
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblAccountsByCriteria]
+    @intGLNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL,
+    @bitInactive bit = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBank bit = NULL,
+    @bitRecon bit = NULL,
+    @bitInventory bit = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @bitLinkREarnings bit = NULL,
+    @bitLinkCEarnings bit = NULL,
+    @bitLinkAP bit = NULL,
+    @bitLinkPurDisc bit = NULL,
+    @bitLinkAR bit = NULL,
+    @bitLinkSalesDisc bit = NULL,
+    @bitLinkAssCosts bit = NULL,
+    @bitLinkAdjWriteOff bit = NULL,
+    @bitIsLinkedAccount bit = NULL,
+    @bitDefBank bit = NULL,
+    @bitLinkDeposit bit = NULL,
+    @bitLinkPrePay bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @bitLinkExc bit = NULL,
+    @bitAllowCenters bit = NULL,
+    @intCheqNumber bigint = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL,
+    @bitLinkGRV bit = NULL,
+    @bitLinkAddCost bit = NULL,
+    @bitLinkDelAdvice bit = NULL,
+    @bitLinkWIP bit = NULL,
+    @bitLinkManStandardCost bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.*, c.[strCurrName], c.[strCurrSymbol], c.[bitTrailingSymb], c.[strThousSymb], c.[strDecSymb], c.[intDecimals], c.[strCentsName], c.[bitHome]
+    FROM [dbo].[tblAccounts] a LEFT JOIN [dbo].[tblCurrency] c ON c.[strCurrency] = a.[strCurrency]
+    WHERE (@intGLNumber IS NULL OR @intGLNumber = '' OR a.[intGLNumber] LIKE @intGLNumber + '%')
+      AND (@strDesc IS NULL OR @strDesc = '' OR a.[strDesc] LIKE '%' + @strDesc + '%')
+      AND (@strField1 IS NULL OR @strField1 = '' OR a.[strField1] LIKE '%' + @strField1 + '%')
+      AND (@strField2 IS NULL OR @strField2 = '' OR a.[strField2] LIKE '%' + @strField2 + '%')
+      AND (@strField3 IS NULL OR @strField3 = '' OR a.[strField3] LIKE '%' + @strField3 + '%')
+      AND (@strField4 IS NULL OR @strField4 = '' OR a.[strField4] LIKE '%' + @strField4 + '%')
+      AND (@strField5 IS NULL OR @strField5 = '' OR a.[strField5] LIKE '%' + @strField5 + '%')
+      AND (@strField6 IS NULL OR @strField6 = '' OR a.[strField6] LIKE '%' + @strField6 + '%')
+      AND (@strCurrency IS NULL OR @strCurrency = '' OR a.[strCurrency] LIKE '%' + @strCurrency + '%')
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddtblAccounts]
+    @intGLNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL,
+    @bitInactive bit = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBank bit = NULL,
+    @bitRecon bit = NULL,
+    @bitInventory bit = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @bitLinkREarnings bit = NULL,
+    @bitLinkCEarnings bit = NULL,
+    @bitLinkAP bit = NULL,
+    @bitLinkPurDisc bit = NULL,
+    @bitLinkAR bit = NULL,
+    @bitLinkSalesDisc bit = NULL,
+    @bitLinkAssCosts bit = NULL,
+    @bitLinkAdjWriteOff bit = NULL,
+    @bitIsLinkedAccount bit = NULL,
+    @bitDefBank bit = NULL,
+    @bitLinkDeposit bit = NULL,
+    @bitLinkPrePay bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @bitLinkExc bit = NULL,
+    @bitAllowCenters bit = NULL,
+    @intCheqNumber bigint = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL,
+    @bitLinkGRV bit = NULL,
+    @bitLinkAddCost bit = NULL,
+    @bitLinkDelAdvice bit = NULL,
+    @bitLinkWIP bit = NULL,
+    @bitLinkManStandardCost bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblAccounts] ([intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost])
+    VALUES (@intGLNumber, @strDesc, @intAccType, @intGroupCode, @intAccClass, @bitInactive, @decOpenBalance, @decBalance, @decLYOpenBalance, @decLYEndBalance, @bitBank, @bitRecon, @bitInventory, @bitBudget, @bitUsed, @bitUsedLY, @bitLinkREarnings, @bitLinkCEarnings, @bitLinkAP, @bitLinkPurDisc, @bitLinkAR, @bitLinkSalesDisc, @bitLinkAssCosts, @bitLinkAdjWriteOff, @bitIsLinkedAccount, @bitDefBank, @bitLinkDeposit, @bitLinkPrePay, @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, @bitLinkExc, @bitAllowCenters, @intCheqNumber, @strCurrency, @decOpenBalanceF, @decBalanceF, @decLYOpenBalanceF, @decLYEndBalanceF, @bitLinkGRV, @bitLinkAddCost, @bitLinkDelAdvice, @bitLinkWIP, @bitLinkManStandardCost);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[UpdatetblAccounts]
+    @intGLNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL,
+    @bitInactive bit = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBank bit = NULL,
+    @bitRecon bit = NULL,
+    @bitInventory bit = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @bitLinkREarnings bit = NULL,
+    @bitLinkCEarnings bit = NULL,
+    @bitLinkAP bit = NULL,
+    @bitLinkPurDisc bit = NULL,
+    @bitLinkAR bit = NULL,
+    @bitLinkSalesDisc bit = NULL,
+    @bitLinkAssCosts bit = NULL,
+    @bitLinkAdjWriteOff bit = NULL,
+    @bitIsLinkedAccount bit = NULL,
+    @bitDefBank bit = NULL,
+    @bitLinkDeposit bit = NULL,
+    @bitLinkPrePay bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @bitLinkExc bit = NULL,
+    @bitAllowCenters bit = NULL,
+    @intCheqNumber bigint = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL,
+    @bitLinkGRV bit = NULL,
+    @bitLinkAddCost bit = NULL,
+    @bitLinkDelAdvice bit = NULL,
+    @bitLinkWIP bit = NULL,
+    @bitLinkManStandardCost bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblAccounts] SET
+        [strDesc] = @strDesc,
+        [intAccType] = @intAccType,
+        [intGroupCode] = @intGroupCode,
+        [intAccClass] = @intAccClass,
+        [bitInactive] = @bitInactive,
+        [decOpenBalance] = @decOpenBalance,
+        [decBalance] = @decBalance,
+        [decLYOpenBalance] = @decLYOpenBalance,
+        [decLYEndBalance] = @decLYEndBalance,
+        [bitBank] = @bitBank,
+        [bitRecon] = @bitRecon,
+        [bitInventory] = @bitInventory,
+        [bitBudget] = @bitBudget,
+        [bitUsed] = @bitUsed,
+        [bitUsedLY] = @bitUsedLY,
+        [bitLinkREarnings] = @bitLinkREarnings,
+        [bitLinkCEarnings] = @bitLinkCEarnings,
+        [bitLinkAP] = @bitLinkAP,
+        [bitLinkPurDisc] = @bitLinkPurDisc,
+        [bitLinkAR] = @bitLinkAR,
+        [bitLinkSalesDisc] = @bitLinkSalesDisc,
+        [bitLinkAssCosts] = @bitLinkAssCosts,
+        [bitLinkAdjWriteOff] = @bitLinkAdjWriteOff,
+        [bitIsLinkedAccount] = @bitIsLinkedAccount,
+        [bitDefBank] = @bitDefBank,
+        [bitLinkDeposit] = @bitLinkDeposit,
+        [bitLinkPrePay] = @bitLinkPrePay,
+        [strField1] = @strField1,
+        [strField2] = @strField2,
+        [strField3] = @strField3,
+        [strField4] = @strField4,
+        [strField5] = @strField5,
+        [strField6] = @strField6,
+        [bitLinkExc] = @bitLinkExc,
+        [bitAllowCenters] = @bitAllowCenters,
+        [intCheqNumber] = @intCheqNumber,
+        [strCurrency] = @strCurrency,
+        [decOpenBalanceF] = @decOpenBalanceF,
+        [decBalanceF] = @decBalanceF,
+        [decLYOpenBalanceF] = @decLYOpenBalanceF,
+        [decLYEndBalanceF] = @decLYEndBalanceF,
+        [bitLinkGRV] = @bitLinkGRV,
+        [bitLinkAddCost] = @bitLinkAddCost,
+        [bitLinkDelAdvice] = @bitLinkDelAdvice,
+        [bitLinkWIP] = @bitLinkWIP,
+        [bitLinkManStandardCost] = @bitLinkManStandardCost
+    WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblAccounts]
+    @intGLNumber nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddUpdatetblAccounts]
+    @intGLNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL,
+    @bitInactive bit = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBank bit = NULL,
+    @bitRecon bit = NULL,
+    @bitInventory bit = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @bitLinkREarnings bit = NULL,
+    @bitLinkCEarnings bit = NULL,
+    @bitLinkAP bit = NULL,
+    @bitLinkPurDisc bit = NULL,
+    @bitLinkAR bit = NULL,
+    @bitLinkSalesDisc bit = NULL,
+    @bitLinkAssCosts bit = NULL,
+    @bitLinkAdjWriteOff bit = NULL,
+    @bitIsLinkedAccount bit = NULL,
+    @bitDefBank bit = NULL,
+    @bitLinkDeposit bit = NULL,
+    @bitLinkPrePay bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @bitLinkExc bit = NULL,
+    @bitAllowCenters bit = NULL,
+    @intCheqNumber bigint = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL,
+    @bitLinkGRV bit = NULL,
+    @bitLinkAddCost bit = NULL,
+    @bitLinkDelAdvice bit = NULL,
+    @bitLinkWIP bit = NULL,
+    @bitLinkManStandardCost bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @intGLNumber)
+        UPDATE [dbo].[tblAccounts] SET
+        [strDesc] = @strDesc,
+        [intAccType] = @intAccType,
+        [intGroupCode] = @intGroupCode,
+        [intAccClass] = @intAccClass,
+        [bitInactive] = @bitInactive,
+        [decOpenBalance] = @decOpenBalance,
+        [decBalance] = @decBalance,
+        [decLYOpenBalance] = @decLYOpenBalance,
+        [decLYEndBalance] = @decLYEndBalance,
+        [bitBank] = @bitBank,
+        [bitRecon] = @bitRecon,
+        [bitInventory] = @bitInventory,
+        [bitBudget] = @bitBudget,
+        [bitUsed] = @bitUsed,
+        [bitUsedLY] = @bitUsedLY,
+        [bitLinkREarnings] = @bitLinkREarnings,
+        [bitLinkCEarnings] = @bitLinkCEarnings,
+        [bitLinkAP] = @bitLinkAP,
+        [bitLinkPurDisc] = @bitLinkPurDisc,
+        [bitLinkAR] = @bitLinkAR,
+        [bitLinkSalesDisc] = @bitLinkSalesDisc,
+        [bitLinkAssCosts] = @bitLinkAssCosts,
+        [bitLinkAdjWriteOff] = @bitLinkAdjWriteOff,
+        [bitIsLinkedAccount] = @bitIsLinkedAccount,
+        [bitDefBank] = @bitDefBank,
+        [bitLinkDeposit] = @bitLinkDeposit,
+        [bitLinkPrePay] = @bitLinkPrePay,
+        [strField1] = @strField1,
+        [strField2] = @strField2,
+        [strField3] = @strField3,
+        [strField4] = @strField4,
+        [strField5] = @strField5,
+        [strField6] = @strField6,
+        [bitLinkExc] = @bitLinkExc,
+        [bitAllowCenters] = @bitAllowCenters,
+        [intCheqNumber] = @intCheqNumber,
+        [strCurrency] = @strCurrency,
+        [decOpenBalanceF] = @decOpenBalanceF,
+        [decBalanceF] = @decBalanceF,
+        [decLYOpenBalanceF] = @decLYOpenBalanceF,
+        [decLYEndBalanceF] = @decLYEndBalanceF,
+        [bitLinkGRV] = @bitLinkGRV,
+        [bitLinkAddCost] = @bitLinkAddCost,
+        [bitLinkDelAdvice] = @bitLinkDelAdvice,
+        [bitLinkWIP] = @bitLinkWIP,
+        [bitLinkManStandardCost] = @bitLinkManStandardCost
+        WHERE [intGLNumber] = @intGLNumber;
+    ELSE
+        INSERT INTO [dbo].[tblAccounts] ([intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost])
+        VALUES (@intGLNumber, @strDesc, @intAccType, @intGroupCode, @intAccClass, @bitInactive, @decOpenBalance, @decBalance, @decLYOpenBalance, @decLYEndBalance, @bitBank, @bitRecon, @bitInventory, @bitBudget, @bitUsed, @bitUsedLY, @bitLinkREarnings, @bitLinkCEarnings, @bitLinkAP, @bitLinkPurDisc, @bitLinkAR, @bitLinkSalesDisc, @bitLinkAssCosts, @bitLinkAdjWriteOff, @bitIsLinkedAccount, @bitDefBank, @bitLinkDeposit, @bitLinkPrePay, @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, @bitLinkExc, @bitAllowCenters, @intCheqNumber, @strCurrency, @decOpenBalanceF, @decBalanceF, @decLYOpenBalanceF, @decLYEndBalanceF, @bitLinkGRV, @bitLinkAddCost, @bitLinkDelAdvice, @bitLinkWIP, @bitLinkManStandardCost);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GetAlltblDimensionProfiles]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.* FROM [dbo].[tblDimensionProfiles] d
+    ORDER BY d.[strDimProCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblDimensionProfilesByCriteria]
+    @strDimProCode nvarchar(50) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitAutoInvoke bit = NULL,
+    @intRoundingDecimals int = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.* FROM [dbo].[tblDimensionProfiles] d
+    WHERE (@strDimProCode IS NULL OR @strDimProCode = '' OR d.[strDimProCode] LIKE @strDimProCode + '%')
+      AND (@strDescription IS NULL OR @strDescription = '' OR d.[strDescription] LIKE '%' + @strDescription + '%')
+    ORDER BY d.[strDimProCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddtblDimensionProfiles]
+    @strDimProCode nvarchar(50) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitAutoInvoke bit = NULL,
+    @intRoundingDecimals int = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblDimensionProfiles] ([strDimProCode], [strDescription], [bitAutoInvoke], [intRoundingDecimals], [bitInactive])
+    VALUES (@strDimProCode, @strDescription, @bitAutoInvoke, @intRoundingDecimals, @bitInactive);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[UpdatetblDimensionProfiles]
+    @strDimProCode nvarchar(50) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitAutoInvoke bit = NULL,
+    @intRoundingDecimals int = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblDimensionProfiles] SET
+        [strDescription] = @strDescription,
+        [bitAutoInvoke] = @bitAutoInvoke,
+        [intRoundingDecimals] = @intRoundingDecimals,
+        [bitInactive] = @bitInactive
+    WHERE [strDimProCode] = @strDimProCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblDimensionProfiles]
+    @strDimProCode nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDimensionProfiles] WHERE [strDimProCode] = @strDimProCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddUpdatetblDimensionProfiles]
+    @strDimProCode nvarchar(50) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitAutoInvoke bit = NULL,
+    @intRoundingDecimals int = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblDimensionProfiles] WHERE [strDimProCode] = @strDimProCode)
+        UPDATE [dbo].[tblDimensionProfiles] SET
+        [strDescription] = @strDescription,
+        [bitAutoInvoke] = @bitAutoInvoke,
+        [intRoundingDecimals] = @intRoundingDecimals,
+        [bitInactive] = @bitInactive
+        WHERE [strDimProCode] = @strDimProCode;
+    ELSE
+        INSERT INTO [dbo].[tblDimensionProfiles] ([strDimProCode], [strDescription], [bitAutoInvoke], [intRoundingDecimals], [bitInactive])
+        VALUES (@strDimProCode, @strDescription, @bitAutoInvoke, @intRoundingDecimals, @bitInactive);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GetAlltblDimProLines]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT l.*, p.[strDescription], p.[bitAutoInvoke], p.[intRoundingDecimals], p.[bitInactive]
+    FROM [dbo].[tblDimProLines] l LEFT JOIN [dbo].[tblDimensionProfiles] p ON p.[strDimProCode] = l.[strDimProCode]
+    ORDER BY l.[strDimProCode], l.[intLineNo];
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblDimProLinesByCriteria]
+    @strDimProCode nvarchar(50) = NULL,
+    @intLineNo int = NULL,
+    @strLineDesc nvarchar(255) = NULL,
+    @decDefaultValue decimal(19,4) = NULL,
+    @bitReadOnly bit = NULL,
+    @bitVisible bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT l.*, p.[strDescription], p.[bitAutoInvoke], p.[intRoundingDecimals], p.[bitInactive]
+    FROM [dbo].[tblDimProLines] l LEFT JOIN [dbo].[tblDimensionProfiles] p ON p.[strDimProCode] = l.[strDimProCode]
+    WHERE (@strDimProCode IS NULL OR @strDimProCode = '' OR l.[strDimProCode] LIKE @strDimProCode + '%')
+      AND (@strLineDesc IS NULL OR @strLineDesc = '' OR l.[strLineDesc] LIKE '%' + @strLineDesc + '%')
+    ORDER BY l.[strDimProCode], l.[intLineNo];
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddtblDimProLines]
+    @strDimProCode nvarchar(50) = NULL,
+    @intLineNo int = NULL,
+    @strLineDesc nvarchar(255) = NULL,
+    @decDefaultValue decimal(19,4) = NULL,
+    @bitReadOnly bit = NULL,
+    @bitVisible bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblDimProLines] ([strDimProCode], [intLineNo], [strLineDesc], [decDefaultValue], [bitReadOnly], [bitVisible])
+    VALUES (@strDimProCode, @intLineNo, @strLineDesc, @decDefaultValue, @bitReadOnly, @bitVisible);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[UpdatetblDimProLines]
+    @strDimProCode nvarchar(50) = NULL,
+    @intLineNo int = NULL,
+    @strLineDesc nvarchar(255) = NULL,
+    @decDefaultValue decimal(19,4) = NULL,
+    @bitReadOnly bit = NULL,
+    @bitVisible bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblDimProLines] SET
+        [strLineDesc] = @strLineDesc,
+        [decDefaultValue] = @decDefaultValue,
+        [bitReadOnly] = @bitReadOnly,
+        [bitVisible] = @bitVisible
+    WHERE [strDimProCode] = @strDimProCode AND [intLineNo] = @intLineNo;
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblDimProLines]
+    @strDimProCode nvarchar(50) = NULL,
+    @intLineNo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDimProLines] WHERE [strDimProCode] = @strDimProCode AND [intLineNo] = @intLineNo;
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddUpdatetblDimProLines]
+    @strDimProCode nvarchar(50) = NULL,
+    @intLineNo int = NULL,
+    @strLineDesc nvarchar(255) = NULL,
+    @decDefaultValue decimal(19,4) = NULL,
+    @bitReadOnly bit = NULL,
+    @bitVisible bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblDimProLines] WHERE [strDimProCode] = @strDimProCode AND [intLineNo] = @intLineNo)
+        UPDATE [dbo].[tblDimProLines] SET
+        [strLineDesc] = @strLineDesc,
+        [decDefaultValue] = @decDefaultValue,
+        [bitReadOnly] = @bitReadOnly,
+        [bitVisible] = @bitVisible
+        WHERE [strDimProCode] = @strDimProCode AND [intLineNo] = @intLineNo;
+    ELSE
+        INSERT INTO [dbo].[tblDimProLines] ([strDimProCode], [intLineNo], [strLineDesc], [decDefaultValue], [bitReadOnly], [bitVisible])
+        VALUES (@strDimProCode, @intLineNo, @strLineDesc, @decDefaultValue, @bitReadOnly, @bitVisible);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GetAlltblInvCat]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.* FROM [dbo].[tblInvCat] c
+    ORDER BY c.[strCategory];
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvCatByCriteria]
+    @strCategory nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @bitInactive bit = NULL,
+    @decMinMarginPerc decimal(19,4) = NULL,
+    @bitUseMinMarginPerc bit = NULL,
+    @intAlertOnMinMarginPerc int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.* FROM [dbo].[tblInvCat] c
+    WHERE (@strCategory IS NULL OR @strCategory = '' OR c.[strCategory] LIKE @strCategory + '%')
+      AND (@strDesc IS NULL OR @strDesc = '' OR c.[strDesc] LIKE '%' + @strDesc + '%')
+    ORDER BY c.[strCategory];
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddtblInvCat]
+    @strCategory nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @bitInactive bit = NULL,
+    @decMinMarginPerc decimal(19,4) = NULL,
+    @bitUseMinMarginPerc bit = NULL,
+    @intAlertOnMinMarginPerc int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblInvCat] ([strCategory], [strDesc], [bitInactive], [decMinMarginPerc], [bitUseMinMarginPerc], [intAlertOnMinMarginPerc])
+    VALUES (@strCategory, @strDesc, @bitInactive, @decMinMarginPerc, @bitUseMinMarginPerc, @intAlertOnMinMarginPerc);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[UpdatetblInvCat]
+    @strCategory nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @bitInactive bit = NULL,
+    @decMinMarginPerc decimal(19,4) = NULL,
+    @bitUseMinMarginPerc bit = NULL,
+    @intAlertOnMinMarginPerc int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblInvCat] SET
+        [strDesc] = @strDesc,
+        [bitInactive] = @bitInactive,
+        [decMinMarginPerc] = @decMinMarginPerc,
+        [bitUseMinMarginPerc] = @bitUseMinMarginPerc,
+        [intAlertOnMinMarginPerc] = @intAlertOnMinMarginPerc
+    WHERE [strCategory] = @strCategory;
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblInvCat]
+    @strCategory nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblInvCat] WHERE [strCategory] = @strCategory;
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddUpdatetblInvCat]
+    @strCategory nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @bitInactive bit = NULL,
+    @decMinMarginPerc decimal(19,4) = NULL,
+    @bitUseMinMarginPerc bit = NULL,
+    @intAlertOnMinMarginPerc int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblInvCat] WHERE [strCategory] = @strCategory)
+        UPDATE [dbo].[tblInvCat] SET
+        [strDesc] = @strDesc,
+        [bitInactive] = @bitInactive,
+        [decMinMarginPerc] = @decMinMarginPerc,
+        [bitUseMinMarginPerc] = @bitUseMinMarginPerc,
+        [intAlertOnMinMarginPerc] = @intAlertOnMinMarginPerc
+        WHERE [strCategory] = @strCategory;
+    ELSE
+        INSERT INTO [dbo].[tblInvCat] ([strCategory], [strDesc], [bitInactive], [decMinMarginPerc], [bitUseMinMarginPerc], [intAlertOnMinMarginPerc])
+        VALUES (@strCategory, @strDesc, @bitInactive, @decMinMarginPerc, @bitUseMinMarginPerc, @intAlertOnMinMarginPerc);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GetAlltblInv]
+    @strLocName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT i.[strPartNumber], i.[strDesc], CAST(i.[intType] AS nvarchar(10)) AS [intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLRevenue], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit]
+    FROM [dbo].[tblInv] i
+    WHERE @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>')
+       OR EXISTS (SELECT 1 FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName)
+    ORDER BY i.[strPartNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddtblInv]
+    @strPartNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intType tinyint = NULL,
+    @strCategory nvarchar(100) = NULL,
+    @strAcctSet nvarchar(100) = NULL,
+    @intExpAcct nvarchar(100) = NULL,
+    @decCostOnPO decimal(19,4) = NULL,
+    @bitUseLPPOnPO bit = NULL,
+    @intReorderQty int = NULL,
+    @strBuyUnit nvarchar(100) = NULL,
+    @strStockUnit nvarchar(100) = NULL,
+    @decBuyToStock decimal(19,4) = NULL,
+    @bitAllowPriceChg bit = NULL,
+    @dteDateLastSale datetime = NULL,
+    @dteLastPurchase datetime = NULL,
+    @decLastPPUnit decimal(19,4) = NULL,
+    @dteLastUpdated datetime = NULL,
+    @bitUseBOM bit = NULL,
+    @intBOMQty int = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @bitInactive bit = NULL,
+    @decSumAvail decimal(19,4) = NULL,
+    @decSumAlloc decimal(19,4) = NULL,
+    @decSumOnHand decimal(19,4) = NULL,
+    @decSumValue decimal(19,4) = NULL,
+    @decSumOnOrder decimal(19,4) = NULL,
+    @decSumOpenQty decimal(19,4) = NULL,
+    @decSumOpenValue decimal(19,4) = NULL,
+    @decSumValYearStart decimal(19,4) = NULL,
+    @decSumQtyYearStart decimal(19,4) = NULL,
+    @decSumAmtSoldYTD decimal(19,4) = NULL,
+    @decSumAmtSoldLY decimal(19,4) = NULL,
+    @decSumQtySoldYTD decimal(19,4) = NULL,
+    @decSumQtySoldLY decimal(19,4) = NULL,
+    @decSumCOGSYTD decimal(19,4) = NULL,
+    @decSumCOGSLY decimal(19,4) = NULL,
+    @intSumNumTransYTD bigint = NULL,
+    @intSumNumTransLY bigint = NULL,
+    @bitAutoBuild bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strBarCode nvarchar(100) = NULL,
+    @decStandardCost decimal(19,4) = NULL,
+    @strBinLoc nvarchar(100) = NULL,
+    @bitItemNumConvUsed bit = NULL,
+    @strSellUnit nvarchar(100) = NULL,
+    @strSellStockUnit nvarchar(100) = NULL,
+    @decSellFromStock decimal(19,4) = NULL,
+    @strItemSegment1 nvarchar(100) = NULL,
+    @strItemSegment2 nvarchar(100) = NULL,
+    @strItemSegment3 nvarchar(100) = NULL,
+    @strItemSegment4 nvarchar(100) = NULL,
+    @strInvNumConv nvarchar(100) = NULL,
+    @bitInvSerialType bit = NULL,
+    @strInvSerialType nvarchar(100) = NULL,
+    @decRepairCharge decimal(19,4) = NULL,
+    @strBarCode2 nvarchar(100) = NULL,
+    @bitVoucherEnabled bit = NULL,
+    @strVoucherCode nvarchar(100) = NULL,
+    @decDefSaleQty decimal(19,4) = NULL,
+    @strExtendedDesc nvarchar(max) = NULL,
+    @bitInvExtDescOnSI bit = NULL,
+    @bitInvExtDescOnSO bit = NULL,
+    @bitInvExtDescOnSQ bit = NULL,
+    @bitInvExtDescOnSFHQ bit = NULL,
+    @bitInvExtDescOnCR bit = NULL,
+    @bitInvExtDescOnPI bit = NULL,
+    @bitInvExtDescOnPO bit = NULL,
+    @bitInvExtDescOnPQ bit = NULL,
+    @bitWebstoreItem bit = NULL,
+    @decSumManuf decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblInv] ([strPartNumber], [strDesc], [intType], [strCategory], [strAcctSet], [intExpAcct], [decCostOnPO], [bitUseLPPOnPO], [intReorderQty], [strBuyUnit], [strStockUnit], [decBuyToStock], [bitAllowPriceChg], [dteDateLastSale], [dteLastPurchase], [decLastPPUnit], [dteLastUpdated], [bitUseBOM], [intBOMQty], [strAddInfo], [bitInactive], [decSumAvail], [decSumAlloc], [decSumOnHand], [decSumValue], [decSumOnOrder], [decSumOpenQty], [decSumOpenValue], [decSumValYearStart], [decSumQtyYearStart], [decSumAmtSoldYTD], [decSumAmtSoldLY], [decSumQtySoldYTD], [decSumQtySoldLY], [decSumCOGSYTD], [decSumCOGSLY], [intSumNumTransYTD], [intSumNumTransLY], [bitAutoBuild], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [strBarCode], [decStandardCost], [strBinLoc], [bitItemNumConvUsed], [strSellUnit], [strSellStockUnit], [decSellFromStock], [strItemSegment1], [strItemSegment2], [strItemSegment3], [strItemSegment4], [strInvNumConv], [bitInvSerialType], [strInvSerialType], [decRepairCharge], [strBarCode2], [bitVoucherEnabled], [strVoucherCode], [decDefSaleQty], [strExtendedDesc], [bitInvExtDescOnSI], [bitInvExtDescOnSO], [bitInvExtDescOnSQ], [bitInvExtDescOnSFHQ], [bitInvExtDescOnCR], [bitInvExtDescOnPI], [bitInvExtDescOnPO], [bitInvExtDescOnPQ], [bitWebstoreItem], [decSumManuf])
+    VALUES (@strPartNumber, @strDesc, @intType, @strCategory, @strAcctSet, @intExpAcct, @decCostOnPO, @bitUseLPPOnPO, @intReorderQty, @strBuyUnit, @strStockUnit, @decBuyToStock, @bitAllowPriceChg, @dteDateLastSale, @dteLastPurchase, @decLastPPUnit, @dteLastUpdated, @bitUseBOM, @intBOMQty, @strAddInfo, @bitInactive, @decSumAvail, @decSumAlloc, @decSumOnHand, @decSumValue, @decSumOnOrder, @decSumOpenQty, @decSumOpenValue, @decSumValYearStart, @decSumQtyYearStart, @decSumAmtSoldYTD, @decSumAmtSoldLY, @decSumQtySoldYTD, @decSumQtySoldLY, @decSumCOGSYTD, @decSumCOGSLY, @intSumNumTransYTD, @intSumNumTransLY, @bitAutoBuild, @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, @strBarCode, @decStandardCost, @strBinLoc, @bitItemNumConvUsed, @strSellUnit, @strSellStockUnit, @decSellFromStock, @strItemSegment1, @strItemSegment2, @strItemSegment3, @strItemSegment4, @strInvNumConv, @bitInvSerialType, @strInvSerialType, @decRepairCharge, @strBarCode2, @bitVoucherEnabled, @strVoucherCode, @decDefSaleQty, @strExtendedDesc, @bitInvExtDescOnSI, @bitInvExtDescOnSO, @bitInvExtDescOnSQ, @bitInvExtDescOnSFHQ, @bitInvExtDescOnCR, @bitInvExtDescOnPI, @bitInvExtDescOnPO, @bitInvExtDescOnPQ, @bitWebstoreItem, @decSumManuf);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[UpdatetblInv]
+    @strPartNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intType tinyint = NULL,
+    @strCategory nvarchar(100) = NULL,
+    @strAcctSet nvarchar(100) = NULL,
+    @intExpAcct nvarchar(100) = NULL,
+    @decCostOnPO decimal(19,4) = NULL,
+    @bitUseLPPOnPO bit = NULL,
+    @intReorderQty int = NULL,
+    @strBuyUnit nvarchar(100) = NULL,
+    @strStockUnit nvarchar(100) = NULL,
+    @decBuyToStock decimal(19,4) = NULL,
+    @bitAllowPriceChg bit = NULL,
+    @dteDateLastSale datetime = NULL,
+    @dteLastPurchase datetime = NULL,
+    @decLastPPUnit decimal(19,4) = NULL,
+    @dteLastUpdated datetime = NULL,
+    @bitUseBOM bit = NULL,
+    @intBOMQty int = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @bitInactive bit = NULL,
+    @decSumAvail decimal(19,4) = NULL,
+    @decSumAlloc decimal(19,4) = NULL,
+    @decSumOnHand decimal(19,4) = NULL,
+    @decSumValue decimal(19,4) = NULL,
+    @decSumOnOrder decimal(19,4) = NULL,
+    @decSumOpenQty decimal(19,4) = NULL,
+    @decSumOpenValue decimal(19,4) = NULL,
+    @decSumValYearStart decimal(19,4) = NULL,
+    @decSumQtyYearStart decimal(19,4) = NULL,
+    @decSumAmtSoldYTD decimal(19,4) = NULL,
+    @decSumAmtSoldLY decimal(19,4) = NULL,
+    @decSumQtySoldYTD decimal(19,4) = NULL,
+    @decSumQtySoldLY decimal(19,4) = NULL,
+    @decSumCOGSYTD decimal(19,4) = NULL,
+    @decSumCOGSLY decimal(19,4) = NULL,
+    @intSumNumTransYTD bigint = NULL,
+    @intSumNumTransLY bigint = NULL,
+    @bitAutoBuild bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strBarCode nvarchar(100) = NULL,
+    @decStandardCost decimal(19,4) = NULL,
+    @strBinLoc nvarchar(100) = NULL,
+    @bitItemNumConvUsed bit = NULL,
+    @strSellUnit nvarchar(100) = NULL,
+    @strSellStockUnit nvarchar(100) = NULL,
+    @decSellFromStock decimal(19,4) = NULL,
+    @strItemSegment1 nvarchar(100) = NULL,
+    @strItemSegment2 nvarchar(100) = NULL,
+    @strItemSegment3 nvarchar(100) = NULL,
+    @strItemSegment4 nvarchar(100) = NULL,
+    @strInvNumConv nvarchar(100) = NULL,
+    @bitInvSerialType bit = NULL,
+    @strInvSerialType nvarchar(100) = NULL,
+    @decRepairCharge decimal(19,4) = NULL,
+    @strBarCode2 nvarchar(100) = NULL,
+    @bitVoucherEnabled bit = NULL,
+    @strVoucherCode nvarchar(100) = NULL,
+    @decDefSaleQty decimal(19,4) = NULL,
+    @strExtendedDesc nvarchar(max) = NULL,
+    @bitInvExtDescOnSI bit = NULL,
+    @bitInvExtDescOnSO bit = NULL,
+    @bitInvExtDescOnSQ bit = NULL,
+    @bitInvExtDescOnSFHQ bit = NULL,
+    @bitInvExtDescOnCR bit = NULL,
+    @bitInvExtDescOnPI bit = NULL,
+    @bitInvExtDescOnPO bit = NULL,
+    @bitInvExtDescOnPQ bit = NULL,
+    @bitWebstoreItem bit = NULL,
+    @decSumManuf decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblInv] SET
+        [strDesc] = @strDesc,
+        [intType] = @intType,
+        [strCategory] = @strCategory,
+        [strAcctSet] = @strAcctSet,
+        [intExpAcct] = @intExpAcct,
+        [decCostOnPO] = @decCostOnPO,
+        [bitUseLPPOnPO] = @bitUseLPPOnPO,
+        [intReorderQty] = @intReorderQty,
+        [strBuyUnit] = @strBuyUnit,
+        [strStockUnit] = @strStockUnit,
+        [decBuyToStock] = @decBuyToStock,
+        [bitAllowPriceChg] = @bitAllowPriceChg,
+        [dteDateLastSale] = @dteDateLastSale,
+        [dteLastPurchase] = @dteLastPurchase,
+        [decLastPPUnit] = @decLastPPUnit,
+        [dteLastUpdated] = @dteLastUpdated,
+        [bitUseBOM] = @bitUseBOM,
+        [intBOMQty] = @intBOMQty,
+        [strAddInfo] = @strAddInfo,
+        [bitInactive] = @bitInactive,
+        [decSumAvail] = @decSumAvail,
+        [decSumAlloc] = @decSumAlloc,
+        [decSumOnHand] = @decSumOnHand,
+        [decSumValue] = @decSumValue,
+        [decSumOnOrder] = @decSumOnOrder,
+        [decSumOpenQty] = @decSumOpenQty,
+        [decSumOpenValue] = @decSumOpenValue,
+        [decSumValYearStart] = @decSumValYearStart,
+        [decSumQtyYearStart] = @decSumQtyYearStart,
+        [decSumAmtSoldYTD] = @decSumAmtSoldYTD,
+        [decSumAmtSoldLY] = @decSumAmtSoldLY,
+        [decSumQtySoldYTD] = @decSumQtySoldYTD,
+        [decSumQtySoldLY] = @decSumQtySoldLY,
+        [decSumCOGSYTD] = @decSumCOGSYTD,
+        [decSumCOGSLY] = @decSumCOGSLY,
+        [intSumNumTransYTD] = @intSumNumTransYTD,
+        [intSumNumTransLY] = @intSumNumTransLY,
+        [bitAutoBuild] = @bitAutoBuild,
+        [strField1] = @strField1,
+        [strField2] = @strField2,
+        [strField3] = @strField3,
+        [strField4] = @strField4,
+        [strField5] = @strField5,
+        [strField6] = @strField6,
+        [strBarCode] = @strBarCode,
+        [decStandardCost] = @decStandardCost,
+        [strBinLoc] = @strBinLoc,
+        [bitItemNumConvUsed] = @bitItemNumConvUsed,
+        [strSellUnit] = @strSellUnit,
+        [strSellStockUnit] = @strSellStockUnit,
+        [decSellFromStock] = @decSellFromStock,
+        [strItemSegment1] = @strItemSegment1,
+        [strItemSegment2] = @strItemSegment2,
+        [strItemSegment3] = @strItemSegment3,
+        [strItemSegment4] = @strItemSegment4,
+        [strInvNumConv] = @strInvNumConv,
+        [bitInvSerialType] = @bitInvSerialType,
+        [strInvSerialType] = @strInvSerialType,
+        [decRepairCharge] = @decRepairCharge,
+        [strBarCode2] = @strBarCode2,
+        [bitVoucherEnabled] = @bitVoucherEnabled,
+        [strVoucherCode] = @strVoucherCode,
+        [decDefSaleQty] = @decDefSaleQty,
+        [strExtendedDesc] = @strExtendedDesc,
+        [bitInvExtDescOnSI] = @bitInvExtDescOnSI,
+        [bitInvExtDescOnSO] = @bitInvExtDescOnSO,
+        [bitInvExtDescOnSQ] = @bitInvExtDescOnSQ,
+        [bitInvExtDescOnSFHQ] = @bitInvExtDescOnSFHQ,
+        [bitInvExtDescOnCR] = @bitInvExtDescOnCR,
+        [bitInvExtDescOnPI] = @bitInvExtDescOnPI,
+        [bitInvExtDescOnPO] = @bitInvExtDescOnPO,
+        [bitInvExtDescOnPQ] = @bitInvExtDescOnPQ,
+        [bitWebstoreItem] = @bitWebstoreItem,
+        [decSumManuf] = @decSumManuf
+    WHERE [strPartNumber] = @strPartNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblInv]
+    @strPartNumber nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblInv] WHERE [strPartNumber] = @strPartNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddUpdatetblInv]
+    @strPartNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intType tinyint = NULL,
+    @strCategory nvarchar(100) = NULL,
+    @strAcctSet nvarchar(100) = NULL,
+    @intExpAcct nvarchar(100) = NULL,
+    @decCostOnPO decimal(19,4) = NULL,
+    @bitUseLPPOnPO bit = NULL,
+    @intReorderQty int = NULL,
+    @strBuyUnit nvarchar(100) = NULL,
+    @strStockUnit nvarchar(100) = NULL,
+    @decBuyToStock decimal(19,4) = NULL,
+    @bitAllowPriceChg bit = NULL,
+    @dteDateLastSale datetime = NULL,
+    @dteLastPurchase datetime = NULL,
+    @decLastPPUnit decimal(19,4) = NULL,
+    @dteLastUpdated datetime = NULL,
+    @bitUseBOM bit = NULL,
+    @intBOMQty int = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @bitInactive bit = NULL,
+    @decSumAvail decimal(19,4) = NULL,
+    @decSumAlloc decimal(19,4) = NULL,
+    @decSumOnHand decimal(19,4) = NULL,
+    @decSumValue decimal(19,4) = NULL,
+    @decSumOnOrder decimal(19,4) = NULL,
+    @decSumOpenQty decimal(19,4) = NULL,
+    @decSumOpenValue decimal(19,4) = NULL,
+    @decSumValYearStart decimal(19,4) = NULL,
+    @decSumQtyYearStart decimal(19,4) = NULL,
+    @decSumAmtSoldYTD decimal(19,4) = NULL,
+    @decSumAmtSoldLY decimal(19,4) = NULL,
+    @decSumQtySoldYTD decimal(19,4) = NULL,
+    @decSumQtySoldLY decimal(19,4) = NULL,
+    @decSumCOGSYTD decimal(19,4) = NULL,
+    @decSumCOGSLY decimal(19,4) = NULL,
+    @intSumNumTransYTD bigint = NULL,
+    @intSumNumTransLY bigint = NULL,
+    @bitAutoBuild bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strBarCode nvarchar(100) = NULL,
+    @decStandardCost decimal(19,4) = NULL,
+    @strBinLoc nvarchar(100) = NULL,
+    @bitItemNumConvUsed bit = NULL,
+    @strSellUnit nvarchar(100) = NULL,
+    @strSellStockUnit nvarchar(100) = NULL,
+    @decSellFromStock decimal(19,4) = NULL,
+    @strItemSegment1 nvarchar(100) = NULL,
+    @strItemSegment2 nvarchar(100) = NULL,
+    @strItemSegment3 nvarchar(100) = NULL,
+    @strItemSegment4 nvarchar(100) = NULL,
+    @strInvNumConv nvarchar(100) = NULL,
+    @bitInvSerialType bit = NULL,
+    @strInvSerialType nvarchar(100) = NULL,
+    @decRepairCharge decimal(19,4) = NULL,
+    @strBarCode2 nvarchar(100) = NULL,
+    @bitVoucherEnabled bit = NULL,
+    @strVoucherCode nvarchar(100) = NULL,
+    @decDefSaleQty decimal(19,4) = NULL,
+    @strExtendedDesc nvarchar(max) = NULL,
+    @bitInvExtDescOnSI bit = NULL,
+    @bitInvExtDescOnSO bit = NULL,
+    @bitInvExtDescOnSQ bit = NULL,
+    @bitInvExtDescOnSFHQ bit = NULL,
+    @bitInvExtDescOnCR bit = NULL,
+    @bitInvExtDescOnPI bit = NULL,
+    @bitInvExtDescOnPO bit = NULL,
+    @bitInvExtDescOnPQ bit = NULL,
+    @bitWebstoreItem bit = NULL,
+    @decSumManuf decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblInv] WHERE [strPartNumber] = @strPartNumber)
+        UPDATE [dbo].[tblInv] SET
+        [strDesc] = @strDesc,
+        [intType] = @intType,
+        [strCategory] = @strCategory,
+        [strAcctSet] = @strAcctSet,
+        [intExpAcct] = @intExpAcct,
+        [decCostOnPO] = @decCostOnPO,
+        [bitUseLPPOnPO] = @bitUseLPPOnPO,
+        [intReorderQty] = @intReorderQty,
+        [strBuyUnit] = @strBuyUnit,
+        [strStockUnit] = @strStockUnit,
+        [decBuyToStock] = @decBuyToStock,
+        [bitAllowPriceChg] = @bitAllowPriceChg,
+        [dteDateLastSale] = @dteDateLastSale,
+        [dteLastPurchase] = @dteLastPurchase,
+        [decLastPPUnit] = @decLastPPUnit,
+        [dteLastUpdated] = @dteLastUpdated,
+        [bitUseBOM] = @bitUseBOM,
+        [intBOMQty] = @intBOMQty,
+        [strAddInfo] = @strAddInfo,
+        [bitInactive] = @bitInactive,
+        [decSumAvail] = @decSumAvail,
+        [decSumAlloc] = @decSumAlloc,
+        [decSumOnHand] = @decSumOnHand,
+        [decSumValue] = @decSumValue,
+        [decSumOnOrder] = @decSumOnOrder,
+        [decSumOpenQty] = @decSumOpenQty,
+        [decSumOpenValue] = @decSumOpenValue,
+        [decSumValYearStart] = @decSumValYearStart,
+        [decSumQtyYearStart] = @decSumQtyYearStart,
+        [decSumAmtSoldYTD] = @decSumAmtSoldYTD,
+        [decSumAmtSoldLY] = @decSumAmtSoldLY,
+        [decSumQtySoldYTD] = @decSumQtySoldYTD,
+        [decSumQtySoldLY] = @decSumQtySoldLY,
+        [decSumCOGSYTD] = @decSumCOGSYTD,
+        [decSumCOGSLY] = @decSumCOGSLY,
+        [intSumNumTransYTD] = @intSumNumTransYTD,
+        [intSumNumTransLY] = @intSumNumTransLY,
+        [bitAutoBuild] = @bitAutoBuild,
+        [strField1] = @strField1,
+        [strField2] = @strField2,
+        [strField3] = @strField3,
+        [strField4] = @strField4,
+        [strField5] = @strField5,
+        [strField6] = @strField6,
+        [strBarCode] = @strBarCode,
+        [decStandardCost] = @decStandardCost,
+        [strBinLoc] = @strBinLoc,
+        [bitItemNumConvUsed] = @bitItemNumConvUsed,
+        [strSellUnit] = @strSellUnit,
+        [strSellStockUnit] = @strSellStockUnit,
+        [decSellFromStock] = @decSellFromStock,
+        [strItemSegment1] = @strItemSegment1,
+        [strItemSegment2] = @strItemSegment2,
+        [strItemSegment3] = @strItemSegment3,
+        [strItemSegment4] = @strItemSegment4,
+        [strInvNumConv] = @strInvNumConv,
+        [bitInvSerialType] = @bitInvSerialType,
+        [strInvSerialType] = @strInvSerialType,
+        [decRepairCharge] = @decRepairCharge,
+        [strBarCode2] = @strBarCode2,
+        [bitVoucherEnabled] = @bitVoucherEnabled,
+        [strVoucherCode] = @strVoucherCode,
+        [decDefSaleQty] = @decDefSaleQty,
+        [strExtendedDesc] = @strExtendedDesc,
+        [bitInvExtDescOnSI] = @bitInvExtDescOnSI,
+        [bitInvExtDescOnSO] = @bitInvExtDescOnSO,
+        [bitInvExtDescOnSQ] = @bitInvExtDescOnSQ,
+        [bitInvExtDescOnSFHQ] = @bitInvExtDescOnSFHQ,
+        [bitInvExtDescOnCR] = @bitInvExtDescOnCR,
+        [bitInvExtDescOnPI] = @bitInvExtDescOnPI,
+        [bitInvExtDescOnPO] = @bitInvExtDescOnPO,
+        [bitInvExtDescOnPQ] = @bitInvExtDescOnPQ,
+        [bitWebstoreItem] = @bitWebstoreItem,
+        [decSumManuf] = @decSumManuf
+        WHERE [strPartNumber] = @strPartNumber;
+    ELSE
+        INSERT INTO [dbo].[tblInv] ([strPartNumber], [strDesc], [intType], [strCategory], [strAcctSet], [intExpAcct], [decCostOnPO], [bitUseLPPOnPO], [intReorderQty], [strBuyUnit], [strStockUnit], [decBuyToStock], [bitAllowPriceChg], [dteDateLastSale], [dteLastPurchase], [decLastPPUnit], [dteLastUpdated], [bitUseBOM], [intBOMQty], [strAddInfo], [bitInactive], [decSumAvail], [decSumAlloc], [decSumOnHand], [decSumValue], [decSumOnOrder], [decSumOpenQty], [decSumOpenValue], [decSumValYearStart], [decSumQtyYearStart], [decSumAmtSoldYTD], [decSumAmtSoldLY], [decSumQtySoldYTD], [decSumQtySoldLY], [decSumCOGSYTD], [decSumCOGSLY], [intSumNumTransYTD], [intSumNumTransLY], [bitAutoBuild], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [strBarCode], [decStandardCost], [strBinLoc], [bitItemNumConvUsed], [strSellUnit], [strSellStockUnit], [decSellFromStock], [strItemSegment1], [strItemSegment2], [strItemSegment3], [strItemSegment4], [strInvNumConv], [bitInvSerialType], [strInvSerialType], [decRepairCharge], [strBarCode2], [bitVoucherEnabled], [strVoucherCode], [decDefSaleQty], [strExtendedDesc], [bitInvExtDescOnSI], [bitInvExtDescOnSO], [bitInvExtDescOnSQ], [bitInvExtDescOnSFHQ], [bitInvExtDescOnCR], [bitInvExtDescOnPI], [bitInvExtDescOnPO], [bitInvExtDescOnPQ], [bitWebstoreItem], [decSumManuf])
+        VALUES (@strPartNumber, @strDesc, @intType, @strCategory, @strAcctSet, @intExpAcct, @decCostOnPO, @bitUseLPPOnPO, @intReorderQty, @strBuyUnit, @strStockUnit, @decBuyToStock, @bitAllowPriceChg, @dteDateLastSale, @dteLastPurchase, @decLastPPUnit, @dteLastUpdated, @bitUseBOM, @intBOMQty, @strAddInfo, @bitInactive, @decSumAvail, @decSumAlloc, @decSumOnHand, @decSumValue, @decSumOnOrder, @decSumOpenQty, @decSumOpenValue, @decSumValYearStart, @decSumQtyYearStart, @decSumAmtSoldYTD, @decSumAmtSoldLY, @decSumQtySoldYTD, @decSumQtySoldLY, @decSumCOGSYTD, @decSumCOGSLY, @intSumNumTransYTD, @intSumNumTransLY, @bitAutoBuild, @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, @strBarCode, @decStandardCost, @strBinLoc, @bitItemNumConvUsed, @strSellUnit, @strSellStockUnit, @decSellFromStock, @strItemSegment1, @strItemSegment2, @strItemSegment3, @strItemSegment4, @strInvNumConv, @bitInvSerialType, @strInvSerialType, @decRepairCharge, @strBarCode2, @bitVoucherEnabled, @strVoucherCode, @decDefSaleQty, @strExtendedDesc, @bitInvExtDescOnSI, @bitInvExtDescOnSO, @bitInvExtDescOnSQ, @bitInvExtDescOnSFHQ, @bitInvExtDescOnCR, @bitInvExtDescOnPI, @bitInvExtDescOnPO, @bitInvExtDescOnPQ, @bitWebstoreItem, @decSumManuf);
+    SELECT @@ROWCOUNT;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GetAlltblInvCust]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.*, i.[strDesc], i.[intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLRevenue], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit], cu.*
+    FROM [dbo].[tblInvCust] c INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = c.[strPartNumber]
+    LEFT JOIN [dbo].[tblCustomers] cu ON cu.[strCustName] = c.[strCustName]
+    ORDER BY c.[strPartNumber], c.[strCustName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[GetAlltblInvVend]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.*, i.[strDesc], i.[intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLRevenue], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit], vd.*
+    FROM [dbo].[tblInvVend] v INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = v.[strPartNumber]
+    LEFT JOIN [dbo].[tblVendors] vd ON vd.[strVendName] = v.[strVendName]
+    ORDER BY v.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvVendByCriteria]
+    @lngID bigint = NULL,
+    @strPartNumber nvarchar(50) = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @strItemCode nvarchar(100) = NULL,
+    @strItemDesc nvarchar(255) = NULL,
+    @intWarrantyDays int = NULL,
+    @decPrice decimal(19,4) = NULL,
+    @bitPreferred bit = NULL,
+    @decDiscPerc decimal(19,4) = NULL,
+    @decLocalPrice decimal(19,4) = NULL,
+    @decLandedCostFactor decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.*, i.[strDesc], i.[intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLRevenue], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit], vd.*
+    FROM [dbo].[tblInvVend] v INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = v.[strPartNumber]
+    LEFT JOIN [dbo].[tblVendors] vd ON vd.[strVendName] = v.[strVendName]
+    WHERE (@strPartNumber IS NULL OR @strPartNumber = '' OR v.[strPartNumber] LIKE '%' + @strPartNumber + '%')
+      AND (@strVendName IS NULL OR @strVendName = '' OR v.[strVendName] LIKE '%' + @strVendName + '%')
+      AND (@strItemCode IS NULL OR @strItemCode = '' OR v.[strItemCode] LIKE '%' + @strItemCode + '%')
+      AND (@strItemDesc IS NULL OR @strItemDesc = '' OR v.[strItemDesc] LIKE '%' + @strItemDesc + '%')
+    ORDER BY v.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddtblInvVend]
+    @strPartNumber nvarchar(50) = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @strItemCode nvarchar(100) = NULL,
+    @strItemDesc nvarchar(255) = NULL,
+    @intWarrantyDays int = NULL,
+    @decPrice decimal(19,4) = NULL,
+    @bitPreferred bit = NULL,
+    @decDiscPerc decimal(19,4) = NULL,
+    @decLocalPrice decimal(19,4) = NULL,
+    @decLandedCostFactor decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblInvVend] ([strPartNumber], [strVendName], [strItemCode], [strItemDesc], [intWarrantyDays], [decPrice], [bitPreferred], [decDiscPerc], [decLocalPrice], [decLandedCostFactor])
+    VALUES (@strPartNumber, @strVendName, @strItemCode, @strItemDesc, @intWarrantyDays, @decPrice, @bitPreferred, @decDiscPerc, @decLocalPrice, @decLandedCostFactor);
+    SELECT CAST(SCOPE_IDENTITY() AS int);
+END
+GO
+
+CREATE PROCEDURE [dbo].[UpdatetblInvVend]
+    @strPartNumber nvarchar(50) = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @strItemCode nvarchar(100) = NULL,
+    @strItemDesc nvarchar(255) = NULL,
+    @intWarrantyDays int = NULL,
+    @decPrice decimal(19,4) = NULL,
+    @bitPreferred bit = NULL,
+    @decDiscPerc decimal(19,4) = NULL,
+    @decLocalPrice decimal(19,4) = NULL,
+    @decLandedCostFactor decimal(19,4) = NULL,
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblInvVend] SET
+        [strPartNumber] = @strPartNumber,
+        [strVendName] = @strVendName,
+        [strItemCode] = @strItemCode,
+        [strItemDesc] = @strItemDesc,
+        [intWarrantyDays] = @intWarrantyDays,
+        [decPrice] = @decPrice,
+        [bitPreferred] = @bitPreferred,
+        [decDiscPerc] = @decDiscPerc,
+        [decLocalPrice] = @decLocalPrice,
+        [decLandedCostFactor] = @decLandedCostFactor
+    WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblInvVend]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblInvVend] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[AddUpdatetblInvVend]
+    @strPartNumber nvarchar(50) = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @strItemCode nvarchar(100) = NULL,
+    @strItemDesc nvarchar(255) = NULL,
+    @intWarrantyDays int = NULL,
+    @decPrice decimal(19,4) = NULL,
+    @bitPreferred bit = NULL,
+    @decDiscPerc decimal(19,4) = NULL,
+    @decLocalPrice decimal(19,4) = NULL,
+    @decLandedCostFactor decimal(19,4) = NULL,
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblInvVend] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblInvVend] SET
+        [strPartNumber] = @strPartNumber,
+        [strVendName] = @strVendName,
+        [strItemCode] = @strItemCode,
+        [strItemDesc] = @strItemDesc,
+        [intWarrantyDays] = @intWarrantyDays,
+        [decPrice] = @decPrice,
+        [bitPreferred] = @bitPreferred,
+        [decDiscPerc] = @decDiscPerc,
+        [decLocalPrice] = @decLocalPrice,
+        [decLandedCostFactor] = @decLandedCostFactor
+        WHERE [lngID] = @lngID;
+        SELECT CAST(@lngID AS int);
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblInvVend] ([strPartNumber], [strVendName], [strItemCode], [strItemDesc], [intWarrantyDays], [decPrice], [bitPreferred], [decDiscPerc], [decLocalPrice], [decLandedCostFactor])
+        VALUES (@strPartNumber, @strVendName, @strItemCode, @strItemDesc, @intWarrantyDays, @decPrice, @bitPreferred, @decDiscPerc, @decLocalPrice, @decLandedCostFactor);
+        SELECT CAST(SCOPE_IDENTITY() AS int);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvByCriteria]
+    @strPricelist nvarchar(100) = NULL,
+    @strLocName nvarchar(100) = NULL,
+    @intType nvarchar(100) = NULL,
+    @Date nvarchar(30) = NULL,
+    @FilterType int = NULL,
+    @PageSize int = NULL,
+    @PageNum int = NULL,
+    @Search nvarchar(255) = NULL,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @SubCategoryGroup nvarchar(100) = NULL,
+    @VendorName nvarchar(255) = NULL,
+    @EmployeeName nvarchar(255) = NULL,
+    @BomItem bit = NULL,
+    @SNLotTrack bit = NULL,
+    @ColumnName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @AllLoc bit = CASE WHEN @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>') THEN 1 ELSE 0 END;
+    DECLARE @RowCount int;
+    SELECT @RowCount = COUNT(*)
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1);
+    IF ISNULL(@PageSize, 0) <= 0
+        SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strSubCategory], i.[strSubCategoryGroup], i.[decLastPPUnit], i.[bitUseBOM], i.[bitInactive],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAvail] ELSE x.[decAvail] END AS [decSumAvail],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAlloc] ELSE x.[decAlloc] END AS [decSumAlloc],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnHand] ELSE x.[decOnHand] END AS [decSumOnHand],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumValue] ELSE x.[decValue] END AS [decSumValue],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnOrder] ELSE x.[decOnOrder] END AS [decSumOnOrder],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumManuf] ELSE x.[decManuf] END AS [decSumManuf],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[bitInvSerialType], i.[strBarCode2], i.[bitTrackExpiryDate],
+        @strPricelist AS [strPricelist],
+        (SELECT TOP 1 p.[decSelling] FROM [dbo].[tblInvPrice] p INNER JOIN [dbo].[tblPriceListsByDate] d ON d.[uidPriceBasedID] = p.[uidPriceBasedID] AND d.[strPricelist] = p.[strPricelist]
+          WHERE p.[strPartNumber] = i.[strPartNumber] AND p.[strPricelist] = @strPricelist AND (@Date IS NULL OR @Date = '' OR CAST(@Date AS datetime) BETWEEN d.[dteStartDate] AND d.[dteFinishDate])
+          ORDER BY d.[dteStartDate] DESC) AS [decSelling],
+        i.[intDecimalQuantity],
+        CASE ISNULL(@FilterType, 0)
+            WHEN 1 THEN (SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName)
+            WHEN 2 THEN (SELECT TOP 1 c.[strItemCode] FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName)
+            ELSE '' END AS [strCuVeID],
+        i.[decMovingAvgCost],
+        (SELECT TOP 1 b.[decBudgetQty] FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetQty],
+        (SELECT TOP 1 CASE b.[intBudgetFrequency] WHEN 0 THEN 'Yearly' WHEN 1 THEN 'Half Yearly' WHEN 2 THEN 'Quarterly' WHEN 3 THEN 'Monthly' WHEN 4 THEN 'Weekly' ELSE '' END
+          FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetFrequency],
+        i.[decTransferOrder], i.[decGoodsInTransit],
+        @RowCount AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+    ORDER BY CASE @ColumnName WHEN 'strDesc' THEN i.[strDesc] WHEN 'strCategory' THEN i.[strCategory] WHEN 'strBarCode' THEN i.[strBarCode] ELSE i.[strPartNumber] END, i.[strPartNumber];
+    ELSE
+        SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strSubCategory], i.[strSubCategoryGroup], i.[decLastPPUnit], i.[bitUseBOM], i.[bitInactive],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAvail] ELSE x.[decAvail] END AS [decSumAvail],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAlloc] ELSE x.[decAlloc] END AS [decSumAlloc],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnHand] ELSE x.[decOnHand] END AS [decSumOnHand],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumValue] ELSE x.[decValue] END AS [decSumValue],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnOrder] ELSE x.[decOnOrder] END AS [decSumOnOrder],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumManuf] ELSE x.[decManuf] END AS [decSumManuf],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[bitInvSerialType], i.[strBarCode2], i.[bitTrackExpiryDate],
+        @strPricelist AS [strPricelist],
+        (SELECT TOP 1 p.[decSelling] FROM [dbo].[tblInvPrice] p INNER JOIN [dbo].[tblPriceListsByDate] d ON d.[uidPriceBasedID] = p.[uidPriceBasedID] AND d.[strPricelist] = p.[strPricelist]
+          WHERE p.[strPartNumber] = i.[strPartNumber] AND p.[strPricelist] = @strPricelist AND (@Date IS NULL OR @Date = '' OR CAST(@Date AS datetime) BETWEEN d.[dteStartDate] AND d.[dteFinishDate])
+          ORDER BY d.[dteStartDate] DESC) AS [decSelling],
+        i.[intDecimalQuantity],
+        CASE ISNULL(@FilterType, 0)
+            WHEN 1 THEN (SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName)
+            WHEN 2 THEN (SELECT TOP 1 c.[strItemCode] FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName)
+            ELSE '' END AS [strCuVeID],
+        i.[decMovingAvgCost],
+        (SELECT TOP 1 b.[decBudgetQty] FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetQty],
+        (SELECT TOP 1 CASE b.[intBudgetFrequency] WHEN 0 THEN 'Yearly' WHEN 1 THEN 'Half Yearly' WHEN 2 THEN 'Quarterly' WHEN 3 THEN 'Monthly' WHEN 4 THEN 'Weekly' ELSE '' END
+          FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetFrequency],
+        i.[decTransferOrder], i.[decGoodsInTransit],
+        @RowCount AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+    ORDER BY CASE @ColumnName WHEN 'strDesc' THEN i.[strDesc] WHEN 'strCategory' THEN i.[strCategory] WHEN 'strBarCode' THEN i.[strBarCode] ELSE i.[strPartNumber] END, i.[strPartNumber]
+    OFFSET (CASE WHEN ISNULL(@PageNum, 1) < 1 THEN 0 ELSE @PageNum - 1 END) * @PageSize ROWS FETCH NEXT @PageSize ROWS ONLY;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvByCriteriaCount]
+    @strPricelist nvarchar(100) = NULL,
+    @strLocName nvarchar(100) = NULL,
+    @intType nvarchar(100) = NULL,
+    @Date nvarchar(30) = NULL,
+    @FilterType int = NULL,
+    @PageSize int = NULL,
+    @PageNum int = NULL,
+    @Search nvarchar(255) = NULL,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @SubCategoryGroup nvarchar(100) = NULL,
+    @VendorName nvarchar(255) = NULL,
+    @EmployeeName nvarchar(255) = NULL,
+    @BomItem bit = NULL,
+    @SNLotTrack bit = NULL,
+    @ColumnName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @AllLoc bit = CASE WHEN @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>') THEN 1 ELSE 0 END;
+    SELECT COUNT(*) AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1);
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvByCriteriaByUser]
+    @UserName nvarchar(100) = NULL,
+    @strLocName nvarchar(100) = NULL,
+    @intType nvarchar(100) = NULL,
+    @Date nvarchar(30) = NULL,
+    @FilterType int = NULL,
+    @PageSize int = NULL,
+    @PageNum int = NULL,
+    @Search nvarchar(255) = NULL,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @SubCategoryGroup nvarchar(100) = NULL,
+    @VendorName nvarchar(255) = NULL,
+    @EmployeeName nvarchar(255) = NULL,
+    @BomItem bit = NULL,
+    @SNLotTrack bit = NULL,
+    @ColumnName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @AllLoc bit = CASE WHEN @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>') THEN 1 ELSE 0 END;
+    DECLARE @strPricelist nvarchar(100) = NULL;
+    DECLARE @RowCount int;
+    SELECT @RowCount = COUNT(*)
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName));
+    IF ISNULL(@PageSize, 0) <= 0
+        SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strSubCategory], i.[strSubCategoryGroup], i.[decLastPPUnit], i.[bitUseBOM], i.[bitInactive],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAvail] ELSE x.[decAvail] END AS [decSumAvail],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAlloc] ELSE x.[decAlloc] END AS [decSumAlloc],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnHand] ELSE x.[decOnHand] END AS [decSumOnHand],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumValue] ELSE x.[decValue] END AS [decSumValue],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnOrder] ELSE x.[decOnOrder] END AS [decSumOnOrder],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumManuf] ELSE x.[decManuf] END AS [decSumManuf],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[bitInvSerialType], i.[strBarCode2], i.[bitTrackExpiryDate],
+        @strPricelist AS [strPricelist],
+        (SELECT TOP 1 p.[decSelling] FROM [dbo].[tblInvPrice] p INNER JOIN [dbo].[tblPriceListsByDate] d ON d.[uidPriceBasedID] = p.[uidPriceBasedID] AND d.[strPricelist] = p.[strPricelist]
+          WHERE p.[strPartNumber] = i.[strPartNumber] AND p.[strPricelist] = @strPricelist AND (@Date IS NULL OR @Date = '' OR CAST(@Date AS datetime) BETWEEN d.[dteStartDate] AND d.[dteFinishDate])
+          ORDER BY d.[dteStartDate] DESC) AS [decSelling],
+        i.[intDecimalQuantity],
+        CASE ISNULL(@FilterType, 0)
+            WHEN 1 THEN (SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName)
+            WHEN 2 THEN (SELECT TOP 1 c.[strItemCode] FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName)
+            ELSE '' END AS [strCuVeID],
+        i.[decMovingAvgCost],
+        (SELECT TOP 1 b.[decBudgetQty] FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetQty],
+        (SELECT TOP 1 CASE b.[intBudgetFrequency] WHEN 0 THEN 'Yearly' WHEN 1 THEN 'Half Yearly' WHEN 2 THEN 'Quarterly' WHEN 3 THEN 'Monthly' WHEN 4 THEN 'Weekly' ELSE '' END
+          FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetFrequency],
+        i.[decTransferOrder], i.[decGoodsInTransit],
+        @RowCount AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName))
+    ORDER BY CASE @ColumnName WHEN 'strDesc' THEN i.[strDesc] WHEN 'strCategory' THEN i.[strCategory] WHEN 'strBarCode' THEN i.[strBarCode] ELSE i.[strPartNumber] END, i.[strPartNumber];
+    ELSE
+        SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strSubCategory], i.[strSubCategoryGroup], i.[decLastPPUnit], i.[bitUseBOM], i.[bitInactive],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAvail] ELSE x.[decAvail] END AS [decSumAvail],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAlloc] ELSE x.[decAlloc] END AS [decSumAlloc],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnHand] ELSE x.[decOnHand] END AS [decSumOnHand],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumValue] ELSE x.[decValue] END AS [decSumValue],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnOrder] ELSE x.[decOnOrder] END AS [decSumOnOrder],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumManuf] ELSE x.[decManuf] END AS [decSumManuf],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[bitInvSerialType], i.[strBarCode2], i.[bitTrackExpiryDate],
+        @strPricelist AS [strPricelist],
+        (SELECT TOP 1 p.[decSelling] FROM [dbo].[tblInvPrice] p INNER JOIN [dbo].[tblPriceListsByDate] d ON d.[uidPriceBasedID] = p.[uidPriceBasedID] AND d.[strPricelist] = p.[strPricelist]
+          WHERE p.[strPartNumber] = i.[strPartNumber] AND p.[strPricelist] = @strPricelist AND (@Date IS NULL OR @Date = '' OR CAST(@Date AS datetime) BETWEEN d.[dteStartDate] AND d.[dteFinishDate])
+          ORDER BY d.[dteStartDate] DESC) AS [decSelling],
+        i.[intDecimalQuantity],
+        CASE ISNULL(@FilterType, 0)
+            WHEN 1 THEN (SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName)
+            WHEN 2 THEN (SELECT TOP 1 c.[strItemCode] FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName)
+            ELSE '' END AS [strCuVeID],
+        i.[decMovingAvgCost],
+        (SELECT TOP 1 b.[decBudgetQty] FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetQty],
+        (SELECT TOP 1 CASE b.[intBudgetFrequency] WHEN 0 THEN 'Yearly' WHEN 1 THEN 'Half Yearly' WHEN 2 THEN 'Quarterly' WHEN 3 THEN 'Monthly' WHEN 4 THEN 'Weekly' ELSE '' END
+          FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetFrequency],
+        i.[decTransferOrder], i.[decGoodsInTransit],
+        @RowCount AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName))
+    ORDER BY CASE @ColumnName WHEN 'strDesc' THEN i.[strDesc] WHEN 'strCategory' THEN i.[strCategory] WHEN 'strBarCode' THEN i.[strBarCode] ELSE i.[strPartNumber] END, i.[strPartNumber]
+    OFFSET (CASE WHEN ISNULL(@PageNum, 1) < 1 THEN 0 ELSE @PageNum - 1 END) * @PageSize ROWS FETCH NEXT @PageSize ROWS ONLY;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvByCriteriaByUserCount]
+    @UserName nvarchar(100) = NULL,
+    @strLocName nvarchar(100) = NULL,
+    @intType nvarchar(100) = NULL,
+    @Date nvarchar(30) = NULL,
+    @FilterType int = NULL,
+    @PageSize int = NULL,
+    @PageNum int = NULL,
+    @Search nvarchar(255) = NULL,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @SubCategoryGroup nvarchar(100) = NULL,
+    @VendorName nvarchar(255) = NULL,
+    @EmployeeName nvarchar(255) = NULL,
+    @BomItem bit = NULL,
+    @SNLotTrack bit = NULL,
+    @ColumnName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @AllLoc bit = CASE WHEN @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>') THEN 1 ELSE 0 END;
+    SELECT COUNT(*) AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName));
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvByCriteriaByUserByPriceList]
+    @UserName nvarchar(100) = NULL,
+    @PriceList nvarchar(100) = NULL,
+    @strLocName nvarchar(100) = NULL,
+    @intType nvarchar(100) = NULL,
+    @Date nvarchar(30) = NULL,
+    @FilterType int = NULL,
+    @PageSize int = NULL,
+    @PageNum int = NULL,
+    @Search nvarchar(255) = NULL,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @SubCategoryGroup nvarchar(100) = NULL,
+    @VendorName nvarchar(255) = NULL,
+    @EmployeeName nvarchar(255) = NULL,
+    @BomItem bit = NULL,
+    @SNLotTrack bit = NULL,
+    @ColumnName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @AllLoc bit = CASE WHEN @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>') THEN 1 ELSE 0 END;
+    DECLARE @strPricelist nvarchar(100) = @PriceList;
+    DECLARE @RowCount int;
+    SELECT @RowCount = COUNT(*)
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName));
+    IF ISNULL(@PageSize, 0) <= 0
+        SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strSubCategory], i.[strSubCategoryGroup], i.[decLastPPUnit], i.[bitUseBOM], i.[bitInactive],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAvail] ELSE x.[decAvail] END AS [decSumAvail],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAlloc] ELSE x.[decAlloc] END AS [decSumAlloc],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnHand] ELSE x.[decOnHand] END AS [decSumOnHand],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumValue] ELSE x.[decValue] END AS [decSumValue],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnOrder] ELSE x.[decOnOrder] END AS [decSumOnOrder],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumManuf] ELSE x.[decManuf] END AS [decSumManuf],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[bitInvSerialType], i.[strBarCode2], i.[bitTrackExpiryDate],
+        @strPricelist AS [strPricelist],
+        (SELECT TOP 1 p.[decSelling] FROM [dbo].[tblInvPrice] p INNER JOIN [dbo].[tblPriceListsByDate] d ON d.[uidPriceBasedID] = p.[uidPriceBasedID] AND d.[strPricelist] = p.[strPricelist]
+          WHERE p.[strPartNumber] = i.[strPartNumber] AND p.[strPricelist] = @strPricelist AND (@Date IS NULL OR @Date = '' OR CAST(@Date AS datetime) BETWEEN d.[dteStartDate] AND d.[dteFinishDate])
+          ORDER BY d.[dteStartDate] DESC) AS [decSelling],
+        i.[intDecimalQuantity],
+        CASE ISNULL(@FilterType, 0)
+            WHEN 1 THEN (SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName)
+            WHEN 2 THEN (SELECT TOP 1 c.[strItemCode] FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName)
+            ELSE '' END AS [strCuVeID],
+        i.[decMovingAvgCost],
+        (SELECT TOP 1 b.[decBudgetQty] FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetQty],
+        (SELECT TOP 1 CASE b.[intBudgetFrequency] WHEN 0 THEN 'Yearly' WHEN 1 THEN 'Half Yearly' WHEN 2 THEN 'Quarterly' WHEN 3 THEN 'Monthly' WHEN 4 THEN 'Weekly' ELSE '' END
+          FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetFrequency],
+        i.[decTransferOrder], i.[decGoodsInTransit],
+        @RowCount AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName))
+    ORDER BY CASE @ColumnName WHEN 'strDesc' THEN i.[strDesc] WHEN 'strCategory' THEN i.[strCategory] WHEN 'strBarCode' THEN i.[strBarCode] ELSE i.[strPartNumber] END, i.[strPartNumber];
+    ELSE
+        SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strSubCategory], i.[strSubCategoryGroup], i.[decLastPPUnit], i.[bitUseBOM], i.[bitInactive],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAvail] ELSE x.[decAvail] END AS [decSumAvail],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumAlloc] ELSE x.[decAlloc] END AS [decSumAlloc],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnHand] ELSE x.[decOnHand] END AS [decSumOnHand],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumValue] ELSE x.[decValue] END AS [decSumValue],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumOnOrder] ELSE x.[decOnOrder] END AS [decSumOnOrder],
+        CASE WHEN @AllLoc = 1 THEN i.[decSumManuf] ELSE x.[decManuf] END AS [decSumManuf],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[bitInvSerialType], i.[strBarCode2], i.[bitTrackExpiryDate],
+        @strPricelist AS [strPricelist],
+        (SELECT TOP 1 p.[decSelling] FROM [dbo].[tblInvPrice] p INNER JOIN [dbo].[tblPriceListsByDate] d ON d.[uidPriceBasedID] = p.[uidPriceBasedID] AND d.[strPricelist] = p.[strPricelist]
+          WHERE p.[strPartNumber] = i.[strPartNumber] AND p.[strPricelist] = @strPricelist AND (@Date IS NULL OR @Date = '' OR CAST(@Date AS datetime) BETWEEN d.[dteStartDate] AND d.[dteFinishDate])
+          ORDER BY d.[dteStartDate] DESC) AS [decSelling],
+        i.[intDecimalQuantity],
+        CASE ISNULL(@FilterType, 0)
+            WHEN 1 THEN (SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName)
+            WHEN 2 THEN (SELECT TOP 1 c.[strItemCode] FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName)
+            ELSE '' END AS [strCuVeID],
+        i.[decMovingAvgCost],
+        (SELECT TOP 1 b.[decBudgetQty] FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetQty],
+        (SELECT TOP 1 CASE b.[intBudgetFrequency] WHEN 0 THEN 'Yearly' WHEN 1 THEN 'Half Yearly' WHEN 2 THEN 'Quarterly' WHEN 3 THEN 'Monthly' WHEN 4 THEN 'Weekly' ELSE '' END
+          FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName) AS [BudgetFrequency],
+        i.[decTransferOrder], i.[decGoodsInTransit],
+        @RowCount AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName))
+    ORDER BY CASE @ColumnName WHEN 'strDesc' THEN i.[strDesc] WHEN 'strCategory' THEN i.[strCategory] WHEN 'strBarCode' THEN i.[strBarCode] ELSE i.[strPartNumber] END, i.[strPartNumber]
+    OFFSET (CASE WHEN ISNULL(@PageNum, 1) < 1 THEN 0 ELSE @PageNum - 1 END) * @PageSize ROWS FETCH NEXT @PageSize ROWS ONLY;
+END
+GO
+
+CREATE PROCEDURE [dbo].[GettblInvByCriteriaByUserByPriceListCount]
+    @UserName nvarchar(100) = NULL,
+    @PriceList nvarchar(100) = NULL,
+    @strLocName nvarchar(100) = NULL,
+    @intType nvarchar(100) = NULL,
+    @Date nvarchar(30) = NULL,
+    @FilterType int = NULL,
+    @PageSize int = NULL,
+    @PageNum int = NULL,
+    @Search nvarchar(255) = NULL,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @SubCategoryGroup nvarchar(100) = NULL,
+    @VendorName nvarchar(255) = NULL,
+    @EmployeeName nvarchar(255) = NULL,
+    @BomItem bit = NULL,
+    @SNLotTrack bit = NULL,
+    @ColumnName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @AllLoc bit = CASE WHEN @strLocName IS NULL OR @strLocName IN ('', 'All', '<<All Locations>>') THEN 1 ELSE 0 END;
+    SELECT COUNT(*) AS [intRowCount]
+    FROM [dbo].[tblInv] i
+    LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber] AND x.[strLocName] = @strLocName
+    WHERE (@intType IS NULL OR @intType = '' OR CAST(i.[intType] AS nvarchar(10)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@intType, '"', ''), ',')))
+      AND (@AllLoc = 1 OR x.[strLocName] IS NOT NULL)
+      AND (@Search IS NULL OR @Search = '' OR i.[strPartNumber] LIKE '%' + @Search + '%' OR i.[strDesc] LIKE '%' + @Search + '%' OR i.[strBarCode] LIKE '%' + @Search + '%')
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@SubCategoryGroup IS NULL OR @SubCategoryGroup = '' OR i.[strSubCategoryGroup] = @SubCategoryGroup)
+      AND (ISNULL(@FilterType, 0) <> 1 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strVendName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 2 OR @VendorName IS NULL OR @VendorName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblInvCust] c WHERE c.[strPartNumber] = i.[strPartNumber] AND c.[strCustName] = @VendorName))
+      AND (ISNULL(@FilterType, 0) <> 3 OR @EmployeeName IS NULL OR @EmployeeName = '' OR EXISTS (SELECT 1 FROM [dbo].[tblEmpItemBudgetDT] b WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @EmployeeName))
+      AND (ISNULL(@BomItem, 0) = 0 OR i.[bitUseBOM] = 1)
+      AND (ISNULL(@SNLotTrack, 0) = 0 OR i.[bitInvSerialType] = 1)
+      AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvCatSec] s WHERE s.[strCategory] = i.[strCategory] AND s.[strUserName] = @UserName));
+END
+GO
+
+-- ===========================================================================================
+-- 010 Palladium.DAL: fixed assets and accounts
+-- ===========================================================================================
+
+CREATE PROCEDURE [dbo].[prDepreciationMethods_Delete]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDepreciationMethodYears] WHERE [strCode] = @strCode;
+    DELETE FROM [dbo].[tblDepreciationMethods] WHERE [strCode] = @strCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethods_Save]
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @intCalculationMethod int = NULL,
+    @decPercentage decimal(19,4) = NULL,
+    @intYears int = NULL,
+    @decIniPercentage decimal(19,4) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblDepreciationMethods] WHERE [strCode] = @strCode)
+        UPDATE [dbo].[tblDepreciationMethods] SET
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [intCalculationMethod] = ISNULL(@intCalculationMethod, [intCalculationMethod]),
+            [decPercentage] = ISNULL(@decPercentage, [decPercentage]),
+            [intYears] = ISNULL(@intYears, [intYears]),
+            [decIniPercentage] = ISNULL(@decIniPercentage, [decIniPercentage]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive])
+        WHERE [strCode] = @strCode;
+    ELSE
+        INSERT INTO [dbo].[tblDepreciationMethods] ([strCode], [strDescription], [intCalculationMethod], [decPercentage], [intYears], [decIniPercentage], [bitInactive])
+        VALUES (@strCode, @strDescription, @intCalculationMethod, ISNULL(@decPercentage, 0), @intYears, ISNULL(@decIniPercentage, 0), ISNULL(@bitInactive, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethods_Search]
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @intCalculationMethod int = NULL,
+    @decPercentage decimal(19,4) = NULL,
+    @intYears int = NULL,
+    @decIniPercentage decimal(19,4) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intCalculationMethod], t.[decPercentage], CAST(t.[intYears] AS decimal(19,4)) AS [intYears], t.[decIniPercentage], t.[bitInactive]
+    FROM [dbo].[tblDepreciationMethods] t
+    WHERE (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@intCalculationMethod IS NULL OR t.[intCalculationMethod] = @intCalculationMethod)
+      AND (@decPercentage IS NULL OR t.[decPercentage] = @decPercentage)
+      AND (@intYears IS NULL OR t.[intYears] = @intYears)
+      AND (@decIniPercentage IS NULL OR t.[decIniPercentage] = @decIniPercentage)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethods_Select]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intCalculationMethod], t.[decPercentage], t.[intYears], t.[decIniPercentage], t.[bitInactive]
+    FROM [dbo].[tblDepreciationMethods] t
+    WHERE t.[strCode] = @strCode
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethods_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intCalculationMethod], t.[decPercentage], t.[intYears], t.[decIniPercentage], t.[bitInactive]
+    FROM [dbo].[tblDepreciationMethods] t
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethods_SearchParamWise]
+    @bitIncludeInactive bit = NULL,
+    @strSearch nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intCalculationMethod], t.[decPercentage], t.[intYears], t.[decIniPercentage], t.[bitInactive]
+    FROM [dbo].[tblDepreciationMethods] t
+    WHERE (@bitIncludeInactive = 1 OR ISNULL(t.[bitInactive], 0) = 0)
+      AND (@strSearch IS NULL OR @strSearch = '' OR t.[strCode] LIKE '%' + @strSearch + '%' OR t.[strDescription] LIKE '%' + @strSearch + '%')
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethodYears_Save]
+    @strCode nvarchar(100) = NULL,
+    @intYearNumber int = NULL,
+    @decPercentage decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblDepreciationMethodYears] WHERE [strCode] = @strCode AND [intYearNumber] = @intYearNumber)
+        UPDATE [dbo].[tblDepreciationMethodYears] SET
+            [decPercentage] = ISNULL(@decPercentage, [decPercentage])
+        WHERE [strCode] = @strCode AND [intYearNumber] = @intYearNumber;
+    ELSE
+        INSERT INTO [dbo].[tblDepreciationMethodYears] ([strCode], [intYearNumber], [decPercentage])
+        VALUES (@strCode, @intYearNumber, ISNULL(@decPercentage, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethodYears_Search]
+    @strCode nvarchar(100) = NULL,
+    @intYearNumber int = NULL,
+    @decPercentage decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[intYearNumber], t.[decPercentage]
+    FROM [dbo].[tblDepreciationMethodYears] t
+    WHERE (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@intYearNumber IS NULL OR t.[intYearNumber] = @intYearNumber)
+      AND (@decPercentage IS NULL OR t.[decPercentage] = @decPercentage)
+    ORDER BY t.[strCode], t.[intYearNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationMethodYears_Delete]
+    @strCode nvarchar(100) = NULL,
+    @intYearNumber int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDepreciationMethodYears] WHERE [strCode] = @strCode AND [intYearNumber] = @intYearNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDisposalMethods_Delete]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDisposalMethods] WHERE [strCode] = @strCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDisposalMethods_Save]
+    @lngID bigint = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblDisposalMethods] WHERE [strCode] = @strCode)
+        UPDATE [dbo].[tblDisposalMethods] SET
+            [lngID] = ISNULL(@lngID, [lngID]),
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive])
+        WHERE [strCode] = @strCode;
+    ELSE
+        INSERT INTO [dbo].[tblDisposalMethods] ([lngID], [strCode], [strDescription], [bitInactive])
+        VALUES (@lngID, @strCode, @strDescription, ISNULL(@bitInactive, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDisposalMethods_Search]
+    @lngID bigint = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[bitInactive]
+    FROM [dbo].[tblDisposalMethods] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDisposalMethods_Select]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[bitInactive]
+    FROM [dbo].[tblDisposalMethods] t
+    WHERE t.[strCode] = @strCode
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDisposalMethods_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[bitInactive]
+    FROM [dbo].[tblDisposalMethods] t
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDisposalMethods_SearchParamWise]
+    @bitIncludeInactive bit = NULL,
+    @strSearch nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[bitInactive]
+    FROM [dbo].[tblDisposalMethods] t
+    WHERE (@bitIncludeInactive = 1 OR ISNULL(t.[bitInactive], 0) = 0)
+      AND (@strSearch IS NULL OR @strSearch = '' OR t.[strCode] LIKE '%' + @strSearch + '%' OR t.[strDescription] LIKE '%' + @strSearch + '%')
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCostTypes_Delete]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblCostTypes] WHERE [strCode] = @strCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCostTypes_Save]
+    @lngID bigint = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @strUOM nvarchar(100) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblCostTypes] WHERE [strCode] = @strCode)
+        UPDATE [dbo].[tblCostTypes] SET
+            [lngID] = ISNULL(@lngID, [lngID]),
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [strUOM] = ISNULL(@strUOM, [strUOM]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive])
+        WHERE [strCode] = @strCode;
+    ELSE
+        INSERT INTO [dbo].[tblCostTypes] ([lngID], [strCode], [strDescription], [strUOM], [bitInactive])
+        VALUES (@lngID, @strCode, @strDescription, @strUOM, ISNULL(@bitInactive, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCostTypes_Search]
+    @lngID bigint = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @strUOM nvarchar(100) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[strUOM], t.[bitInactive]
+    FROM [dbo].[tblCostTypes] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@strUOM IS NULL OR t.[strUOM] = @strUOM)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCostTypes_Select]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[strUOM], t.[bitInactive]
+    FROM [dbo].[tblCostTypes] t
+    WHERE t.[strCode] = @strCode
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCostTypes_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[strUOM], t.[bitInactive]
+    FROM [dbo].[tblCostTypes] t
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCostTypes_SearchParamWise]
+    @bitIncludeInactive bit = NULL,
+    @strSearch nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[lngID], t.[strDescription], t.[strUOM], t.[bitInactive]
+    FROM [dbo].[tblCostTypes] t
+    WHERE (@bitIncludeInactive = 1 OR ISNULL(t.[bitInactive], 0) = 0)
+      AND (@strSearch IS NULL OR @strSearch = '' OR t.[strCode] LIKE '%' + @strSearch + '%' OR t.[strDescription] LIKE '%' + @strSearch + '%')
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetTypes_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intDepAccNo], t.[intExpAccNo], t.[intAssetAccNo], t.[intRepairAccNo], t.[strDepreciationCode1], t.[blnUpdateGLCode1], t.[strDepreciationCode2], t.[blnUpdateGLCode2], t.[strDepreciationCode3], t.[blnUpdateGLCode3], t.[strDepreciationCode4], t.[blnUpdateGLCode4], t.[strDepreciationCode5], t.[blnUpdateGLCode5], t.[bitInactive], t.[blnNBVDisplay1], t.[blnNBVDisplay2], t.[blnNBVDisplay3], t.[blnNBVDisplay4], t.[blnNBVDisplay5], t.[strProfitLossOnSaleAccNo]
+    FROM [dbo].[tblAssetTypes] t
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetTypes_SearchParamWise]
+    @bitIncludeInactive bit = NULL,
+    @strSearch nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intDepAccNo], t.[intExpAccNo], t.[intAssetAccNo], t.[intRepairAccNo], t.[strDepreciationCode1], t.[blnUpdateGLCode1], t.[strDepreciationCode2], t.[blnUpdateGLCode2], t.[strDepreciationCode3], t.[blnUpdateGLCode3], t.[strDepreciationCode4], t.[blnUpdateGLCode4], t.[strDepreciationCode5], t.[blnUpdateGLCode5], t.[bitInactive], t.[blnNBVDisplay1], t.[blnNBVDisplay2], t.[blnNBVDisplay3], t.[blnNBVDisplay4], t.[blnNBVDisplay5], t.[strProfitLossOnSaleAccNo]
+    FROM [dbo].[tblAssetTypes] t
+    WHERE (@bitIncludeInactive = 1 OR ISNULL(t.[bitInactive], 0) = 0)
+      AND (@strSearch IS NULL OR @strSearch = '' OR t.[strCode] LIKE '%' + @strSearch + '%' OR t.[strDescription] LIKE '%' + @strSearch + '%')
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetTypes_Delete]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetTypes] WHERE [strCode] = @strCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetTypes_Save]
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @intDepAccNo nvarchar(100) = NULL,
+    @intExpAccNo nvarchar(100) = NULL,
+    @intAssetAccNo nvarchar(100) = NULL,
+    @intRepairAccNo nvarchar(100) = NULL,
+    @strDepreciationCode1 nvarchar(100) = NULL,
+    @blnUpdateGLCode1 bit = NULL,
+    @strDepreciationCode2 nvarchar(100) = NULL,
+    @blnUpdateGLCode2 bit = NULL,
+    @strDepreciationCode3 nvarchar(100) = NULL,
+    @blnUpdateGLCode3 bit = NULL,
+    @strDepreciationCode4 nvarchar(100) = NULL,
+    @blnUpdateGLCode4 bit = NULL,
+    @strDepreciationCode5 nvarchar(100) = NULL,
+    @blnUpdateGLCode5 bit = NULL,
+    @bitInactive bit = NULL,
+    @blnNBVDisplay1 bit = NULL,
+    @blnNBVDisplay2 bit = NULL,
+    @blnNBVDisplay3 bit = NULL,
+    @blnNBVDisplay4 bit = NULL,
+    @blnNBVDisplay5 bit = NULL,
+    @strProfitLossOnSaleAccNo nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAssetTypes] WHERE [strCode] = @strCode)
+        UPDATE [dbo].[tblAssetTypes] SET
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [intDepAccNo] = ISNULL(@intDepAccNo, [intDepAccNo]),
+            [intExpAccNo] = ISNULL(@intExpAccNo, [intExpAccNo]),
+            [intAssetAccNo] = ISNULL(@intAssetAccNo, [intAssetAccNo]),
+            [intRepairAccNo] = ISNULL(@intRepairAccNo, [intRepairAccNo]),
+            [strDepreciationCode1] = ISNULL(@strDepreciationCode1, [strDepreciationCode1]),
+            [blnUpdateGLCode1] = ISNULL(@blnUpdateGLCode1, [blnUpdateGLCode1]),
+            [strDepreciationCode2] = ISNULL(@strDepreciationCode2, [strDepreciationCode2]),
+            [blnUpdateGLCode2] = ISNULL(@blnUpdateGLCode2, [blnUpdateGLCode2]),
+            [strDepreciationCode3] = ISNULL(@strDepreciationCode3, [strDepreciationCode3]),
+            [blnUpdateGLCode3] = ISNULL(@blnUpdateGLCode3, [blnUpdateGLCode3]),
+            [strDepreciationCode4] = ISNULL(@strDepreciationCode4, [strDepreciationCode4]),
+            [blnUpdateGLCode4] = ISNULL(@blnUpdateGLCode4, [blnUpdateGLCode4]),
+            [strDepreciationCode5] = ISNULL(@strDepreciationCode5, [strDepreciationCode5]),
+            [blnUpdateGLCode5] = ISNULL(@blnUpdateGLCode5, [blnUpdateGLCode5]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive]),
+            [blnNBVDisplay1] = ISNULL(@blnNBVDisplay1, [blnNBVDisplay1]),
+            [blnNBVDisplay2] = ISNULL(@blnNBVDisplay2, [blnNBVDisplay2]),
+            [blnNBVDisplay3] = ISNULL(@blnNBVDisplay3, [blnNBVDisplay3]),
+            [blnNBVDisplay4] = ISNULL(@blnNBVDisplay4, [blnNBVDisplay4]),
+            [blnNBVDisplay5] = ISNULL(@blnNBVDisplay5, [blnNBVDisplay5]),
+            [strProfitLossOnSaleAccNo] = ISNULL(@strProfitLossOnSaleAccNo, [strProfitLossOnSaleAccNo])
+        WHERE [strCode] = @strCode;
+    ELSE
+        INSERT INTO [dbo].[tblAssetTypes] ([strCode], [strDescription], [intDepAccNo], [intExpAccNo], [intAssetAccNo], [intRepairAccNo], [strDepreciationCode1], [blnUpdateGLCode1], [strDepreciationCode2], [blnUpdateGLCode2], [strDepreciationCode3], [blnUpdateGLCode3], [strDepreciationCode4], [blnUpdateGLCode4], [strDepreciationCode5], [blnUpdateGLCode5], [bitInactive], [blnNBVDisplay1], [blnNBVDisplay2], [blnNBVDisplay3], [blnNBVDisplay4], [blnNBVDisplay5], [strProfitLossOnSaleAccNo])
+        VALUES (@strCode, @strDescription, @intDepAccNo, @intExpAccNo, @intAssetAccNo, @intRepairAccNo, @strDepreciationCode1, ISNULL(@blnUpdateGLCode1, 0), @strDepreciationCode2, ISNULL(@blnUpdateGLCode2, 0), @strDepreciationCode3, ISNULL(@blnUpdateGLCode3, 0), @strDepreciationCode4, ISNULL(@blnUpdateGLCode4, 0), @strDepreciationCode5, ISNULL(@blnUpdateGLCode5, 0), ISNULL(@bitInactive, 0), ISNULL(@blnNBVDisplay1, 0), ISNULL(@blnNBVDisplay2, 0), ISNULL(@blnNBVDisplay3, 0), ISNULL(@blnNBVDisplay4, 0), ISNULL(@blnNBVDisplay5, 0), @strProfitLossOnSaleAccNo);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetTypes_Search]
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @intDepAccNo nvarchar(100) = NULL,
+    @intExpAccNo nvarchar(100) = NULL,
+    @intAssetAccNo nvarchar(100) = NULL,
+    @intRepairAccNo nvarchar(100) = NULL,
+    @strDepreciationCode1 nvarchar(100) = NULL,
+    @blnUpdateGLCode1 bit = NULL,
+    @strDepreciationCode2 nvarchar(100) = NULL,
+    @blnUpdateGLCode2 bit = NULL,
+    @strDepreciationCode3 nvarchar(100) = NULL,
+    @blnUpdateGLCode3 bit = NULL,
+    @strDepreciationCode4 nvarchar(100) = NULL,
+    @blnUpdateGLCode4 bit = NULL,
+    @strDepreciationCode5 nvarchar(100) = NULL,
+    @blnUpdateGLCode5 bit = NULL,
+    @bitInactive bit = NULL,
+    @blnNBVDisplay1 bit = NULL,
+    @blnNBVDisplay2 bit = NULL,
+    @blnNBVDisplay3 bit = NULL,
+    @blnNBVDisplay4 bit = NULL,
+    @blnNBVDisplay5 bit = NULL,
+    @strProfitLossOnSaleAccNo nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intDepAccNo], t.[intExpAccNo], t.[intAssetAccNo], t.[intRepairAccNo], t.[strDepreciationCode1], t.[blnUpdateGLCode1], t.[strDepreciationCode2], t.[blnUpdateGLCode2], t.[strDepreciationCode3], t.[blnUpdateGLCode3], t.[strDepreciationCode4], t.[blnUpdateGLCode4], t.[strDepreciationCode5], t.[blnUpdateGLCode5], t.[bitInactive], t.[blnNBVDisplay1], t.[blnNBVDisplay2], t.[blnNBVDisplay3], t.[blnNBVDisplay4], t.[blnNBVDisplay5], t.[strProfitLossOnSaleAccNo]
+    FROM [dbo].[tblAssetTypes] t
+    WHERE (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@intDepAccNo IS NULL OR t.[intDepAccNo] = @intDepAccNo)
+      AND (@intExpAccNo IS NULL OR t.[intExpAccNo] = @intExpAccNo)
+      AND (@intAssetAccNo IS NULL OR t.[intAssetAccNo] = @intAssetAccNo)
+      AND (@intRepairAccNo IS NULL OR t.[intRepairAccNo] = @intRepairAccNo)
+      AND (@strDepreciationCode1 IS NULL OR t.[strDepreciationCode1] = @strDepreciationCode1)
+      AND (@blnUpdateGLCode1 IS NULL OR t.[blnUpdateGLCode1] = @blnUpdateGLCode1)
+      AND (@strDepreciationCode2 IS NULL OR t.[strDepreciationCode2] = @strDepreciationCode2)
+      AND (@blnUpdateGLCode2 IS NULL OR t.[blnUpdateGLCode2] = @blnUpdateGLCode2)
+      AND (@strDepreciationCode3 IS NULL OR t.[strDepreciationCode3] = @strDepreciationCode3)
+      AND (@blnUpdateGLCode3 IS NULL OR t.[blnUpdateGLCode3] = @blnUpdateGLCode3)
+      AND (@strDepreciationCode4 IS NULL OR t.[strDepreciationCode4] = @strDepreciationCode4)
+      AND (@blnUpdateGLCode4 IS NULL OR t.[blnUpdateGLCode4] = @blnUpdateGLCode4)
+      AND (@strDepreciationCode5 IS NULL OR t.[strDepreciationCode5] = @strDepreciationCode5)
+      AND (@blnUpdateGLCode5 IS NULL OR t.[blnUpdateGLCode5] = @blnUpdateGLCode5)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+      AND (@blnNBVDisplay1 IS NULL OR t.[blnNBVDisplay1] = @blnNBVDisplay1)
+      AND (@blnNBVDisplay2 IS NULL OR t.[blnNBVDisplay2] = @blnNBVDisplay2)
+      AND (@blnNBVDisplay3 IS NULL OR t.[blnNBVDisplay3] = @blnNBVDisplay3)
+      AND (@blnNBVDisplay4 IS NULL OR t.[blnNBVDisplay4] = @blnNBVDisplay4)
+      AND (@blnNBVDisplay5 IS NULL OR t.[blnNBVDisplay5] = @blnNBVDisplay5)
+      AND (@strProfitLossOnSaleAccNo IS NULL OR t.[strProfitLossOnSaleAccNo] = @strProfitLossOnSaleAccNo)
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetTypes_Select]
+    @strCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[strDescription], t.[intDepAccNo], t.[intExpAccNo], t.[intAssetAccNo], t.[intRepairAccNo], t.[strDepreciationCode1], t.[blnUpdateGLCode1], t.[strDepreciationCode2], t.[blnUpdateGLCode2], t.[strDepreciationCode3], t.[blnUpdateGLCode3], t.[strDepreciationCode4], t.[blnUpdateGLCode4], t.[strDepreciationCode5], t.[blnUpdateGLCode5], t.[bitInactive], t.[blnNBVDisplay1], t.[blnNBVDisplay2], t.[blnNBVDisplay3], t.[blnNBVDisplay4], t.[blnNBVDisplay5], t.[strProfitLossOnSaleAccNo]
+    FROM [dbo].[tblAssetTypes] t
+    WHERE t.[strCode] = @strCode
+    ORDER BY t.[strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssets_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strAssetCode], t.[strAssetDesc], t.[strAssetTypeCode], t.[uidCenterID], t.[strProjNumber], t.[decQuantity], t.[dteDepreciateFrom], t.[strSerialNumber], t.[strTagNumber], t.[dteDisposalDate], t.[strDisposalCode], t.[decDisposalAmount], t.[strVendNumber], t.[dtePurchaseDate], t.[strFinanceMethod], t.[decIntRate], t.[intPeriod], t.[strAccNumber], t.[strCapexOrder], t.[decPurchasePrice], t.[decResidualValue], t.[decInsuredValue], t.[decSalvageValue], t.[decReplacementValue], t.[decDepreciableValue], t.[decRevaluationValue], t.[dteLastDeprecationDate], t.[decRemainingValue], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strNotes], t.[bitInactive], t.[bitIsSubAsset], t.[lngJourID], t.[bitIsRevaluationValueActive], t.[decProfitOrLossOnSale], t.[decOpeningAccumulatedDepreciation1], t.[decOpeningAccumulatedDepreciation2], t.[decOpeningAccumulatedDepreciation3], t.[decOpeningAccumulatedDepreciation4], t.[decOpeningAccumulatedDepreciation5], t.[strBarCode], t.[strVendorInvoiceNumber], t.[strDepreciationCode1], t.[strDepreciationCode2], t.[strDepreciationCode3], t.[strDepreciationCode4], t.[strDepreciationCode5], t.[intLineNo]
+    FROM [dbo].[tblAssets] t
+    ORDER BY t.[strAssetCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssets_Delete]
+    @strAssetCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssets] WHERE [strAssetCode] = @strAssetCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssets_Save]
+    @strAssetCode nvarchar(100) = NULL,
+    @strAssetDesc nvarchar(255) = NULL,
+    @strAssetTypeCode nvarchar(100) = NULL,
+    @uidCenterID uniqueidentifier = NULL,
+    @strProjNumber nvarchar(100) = NULL,
+    @decQuantity decimal(19,4) = NULL,
+    @dteDepreciateFrom datetime = NULL,
+    @strSerialNumber nvarchar(100) = NULL,
+    @strTagNumber nvarchar(100) = NULL,
+    @dteDisposalDate datetime = NULL,
+    @strDisposalCode nvarchar(100) = NULL,
+    @decDisposalAmount decimal(19,4) = NULL,
+    @strVendNumber nvarchar(100) = NULL,
+    @dtePurchaseDate datetime = NULL,
+    @strFinanceMethod nvarchar(100) = NULL,
+    @decIntRate decimal(19,4) = NULL,
+    @intPeriod int = NULL,
+    @strAccNumber nvarchar(100) = NULL,
+    @strCapexOrder nvarchar(100) = NULL,
+    @decPurchasePrice decimal(19,4) = NULL,
+    @decResidualValue decimal(19,4) = NULL,
+    @decInsuredValue decimal(19,4) = NULL,
+    @decSalvageValue decimal(19,4) = NULL,
+    @decReplacementValue decimal(19,4) = NULL,
+    @decDepreciableValue decimal(19,4) = NULL,
+    @decRevaluationValue decimal(19,4) = NULL,
+    @dteLastDeprecationDate datetime = NULL,
+    @decRemainingValue decimal(19,4) = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strField7 nvarchar(100) = NULL,
+    @strField8 nvarchar(100) = NULL,
+    @strField9 nvarchar(100) = NULL,
+    @strField10 nvarchar(100) = NULL,
+    @strField11 nvarchar(100) = NULL,
+    @strField12 nvarchar(100) = NULL,
+    @strNotes nvarchar(max) = NULL,
+    @bitInactive bit = NULL,
+    @bitIsSubAsset bit = NULL,
+    @lngJourID bigint = NULL,
+    @bitIsRevaluationValueActive bit = NULL,
+    @decProfitOrLossOnSale decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation1 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation2 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation3 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation4 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation5 decimal(19,4) = NULL,
+    @strBarCode nvarchar(100) = NULL,
+    @strVendorInvoiceNumber nvarchar(100) = NULL,
+    @strDepreciationCode1 nvarchar(100) = NULL,
+    @strDepreciationCode2 nvarchar(100) = NULL,
+    @strDepreciationCode3 nvarchar(100) = NULL,
+    @strDepreciationCode4 nvarchar(100) = NULL,
+    @strDepreciationCode5 nvarchar(100) = NULL,
+    @intLineNo int = NULL,
+    @isFromPI bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAssets] WHERE [strAssetCode] = @strAssetCode)
+        UPDATE [dbo].[tblAssets] SET
+            [strAssetDesc] = ISNULL(@strAssetDesc, [strAssetDesc]),
+            [strAssetTypeCode] = ISNULL(@strAssetTypeCode, [strAssetTypeCode]),
+            [uidCenterID] = ISNULL(@uidCenterID, [uidCenterID]),
+            [strProjNumber] = ISNULL(@strProjNumber, [strProjNumber]),
+            [decQuantity] = ISNULL(@decQuantity, [decQuantity]),
+            [dteDepreciateFrom] = ISNULL(@dteDepreciateFrom, [dteDepreciateFrom]),
+            [strSerialNumber] = ISNULL(@strSerialNumber, [strSerialNumber]),
+            [strTagNumber] = ISNULL(@strTagNumber, [strTagNumber]),
+            [dteDisposalDate] = ISNULL(@dteDisposalDate, [dteDisposalDate]),
+            [strDisposalCode] = ISNULL(@strDisposalCode, [strDisposalCode]),
+            [decDisposalAmount] = ISNULL(@decDisposalAmount, [decDisposalAmount]),
+            [strVendNumber] = ISNULL(@strVendNumber, [strVendNumber]),
+            [dtePurchaseDate] = ISNULL(@dtePurchaseDate, [dtePurchaseDate]),
+            [strFinanceMethod] = ISNULL(@strFinanceMethod, [strFinanceMethod]),
+            [decIntRate] = ISNULL(@decIntRate, [decIntRate]),
+            [intPeriod] = ISNULL(@intPeriod, [intPeriod]),
+            [strAccNumber] = ISNULL(@strAccNumber, [strAccNumber]),
+            [strCapexOrder] = ISNULL(@strCapexOrder, [strCapexOrder]),
+            [decPurchasePrice] = ISNULL(@decPurchasePrice, [decPurchasePrice]),
+            [decResidualValue] = ISNULL(@decResidualValue, [decResidualValue]),
+            [decInsuredValue] = ISNULL(@decInsuredValue, [decInsuredValue]),
+            [decSalvageValue] = ISNULL(@decSalvageValue, [decSalvageValue]),
+            [decReplacementValue] = ISNULL(@decReplacementValue, [decReplacementValue]),
+            [decDepreciableValue] = ISNULL(@decDepreciableValue, [decDepreciableValue]),
+            [decRevaluationValue] = ISNULL(@decRevaluationValue, [decRevaluationValue]),
+            [dteLastDeprecationDate] = ISNULL(@dteLastDeprecationDate, [dteLastDeprecationDate]),
+            [decRemainingValue] = ISNULL(@decRemainingValue, [decRemainingValue]),
+            [strField1] = ISNULL(@strField1, [strField1]),
+            [strField2] = ISNULL(@strField2, [strField2]),
+            [strField3] = ISNULL(@strField3, [strField3]),
+            [strField4] = ISNULL(@strField4, [strField4]),
+            [strField5] = ISNULL(@strField5, [strField5]),
+            [strField6] = ISNULL(@strField6, [strField6]),
+            [strField7] = ISNULL(@strField7, [strField7]),
+            [strField8] = ISNULL(@strField8, [strField8]),
+            [strField9] = ISNULL(@strField9, [strField9]),
+            [strField10] = ISNULL(@strField10, [strField10]),
+            [strField11] = ISNULL(@strField11, [strField11]),
+            [strField12] = ISNULL(@strField12, [strField12]),
+            [strNotes] = ISNULL(@strNotes, [strNotes]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive]),
+            [bitIsSubAsset] = ISNULL(@bitIsSubAsset, [bitIsSubAsset]),
+            [lngJourID] = ISNULL(@lngJourID, [lngJourID]),
+            [bitIsRevaluationValueActive] = ISNULL(@bitIsRevaluationValueActive, [bitIsRevaluationValueActive]),
+            [decProfitOrLossOnSale] = ISNULL(@decProfitOrLossOnSale, [decProfitOrLossOnSale]),
+            [decOpeningAccumulatedDepreciation1] = ISNULL(@decOpeningAccumulatedDepreciation1, [decOpeningAccumulatedDepreciation1]),
+            [decOpeningAccumulatedDepreciation2] = ISNULL(@decOpeningAccumulatedDepreciation2, [decOpeningAccumulatedDepreciation2]),
+            [decOpeningAccumulatedDepreciation3] = ISNULL(@decOpeningAccumulatedDepreciation3, [decOpeningAccumulatedDepreciation3]),
+            [decOpeningAccumulatedDepreciation4] = ISNULL(@decOpeningAccumulatedDepreciation4, [decOpeningAccumulatedDepreciation4]),
+            [decOpeningAccumulatedDepreciation5] = ISNULL(@decOpeningAccumulatedDepreciation5, [decOpeningAccumulatedDepreciation5]),
+            [strBarCode] = ISNULL(@strBarCode, [strBarCode]),
+            [strVendorInvoiceNumber] = ISNULL(@strVendorInvoiceNumber, [strVendorInvoiceNumber]),
+            [strDepreciationCode1] = ISNULL(@strDepreciationCode1, [strDepreciationCode1]),
+            [strDepreciationCode2] = ISNULL(@strDepreciationCode2, [strDepreciationCode2]),
+            [strDepreciationCode3] = ISNULL(@strDepreciationCode3, [strDepreciationCode3]),
+            [strDepreciationCode4] = ISNULL(@strDepreciationCode4, [strDepreciationCode4]),
+            [strDepreciationCode5] = ISNULL(@strDepreciationCode5, [strDepreciationCode5]),
+            [intLineNo] = ISNULL(@intLineNo, [intLineNo])
+        WHERE [strAssetCode] = @strAssetCode;
+    ELSE
+        INSERT INTO [dbo].[tblAssets] ([strAssetCode], [strAssetDesc], [strAssetTypeCode], [uidCenterID], [strProjNumber], [decQuantity], [dteDepreciateFrom], [strSerialNumber], [strTagNumber], [dteDisposalDate], [strDisposalCode], [decDisposalAmount], [strVendNumber], [dtePurchaseDate], [strFinanceMethod], [decIntRate], [intPeriod], [strAccNumber], [strCapexOrder], [decPurchasePrice], [decResidualValue], [decInsuredValue], [decSalvageValue], [decReplacementValue], [decDepreciableValue], [decRevaluationValue], [dteLastDeprecationDate], [decRemainingValue], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [strField7], [strField8], [strField9], [strField10], [strField11], [strField12], [strNotes], [bitInactive], [bitIsSubAsset], [lngJourID], [bitIsRevaluationValueActive], [decProfitOrLossOnSale], [decOpeningAccumulatedDepreciation1], [decOpeningAccumulatedDepreciation2], [decOpeningAccumulatedDepreciation3], [decOpeningAccumulatedDepreciation4], [decOpeningAccumulatedDepreciation5], [strBarCode], [strVendorInvoiceNumber], [strDepreciationCode1], [strDepreciationCode2], [strDepreciationCode3], [strDepreciationCode4], [strDepreciationCode5], [intLineNo])
+        VALUES (@strAssetCode, @strAssetDesc, @strAssetTypeCode, @uidCenterID, @strProjNumber, ISNULL(@decQuantity, 0), @dteDepreciateFrom, @strSerialNumber, @strTagNumber, @dteDisposalDate, @strDisposalCode, ISNULL(@decDisposalAmount, 0), @strVendNumber, @dtePurchaseDate, @strFinanceMethod, ISNULL(@decIntRate, 0), @intPeriod, @strAccNumber, @strCapexOrder, ISNULL(@decPurchasePrice, 0), ISNULL(@decResidualValue, 0), ISNULL(@decInsuredValue, 0), ISNULL(@decSalvageValue, 0), ISNULL(@decReplacementValue, 0), ISNULL(@decDepreciableValue, 0), ISNULL(@decRevaluationValue, 0), @dteLastDeprecationDate, ISNULL(@decRemainingValue, 0), @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, @strField7, @strField8, @strField9, @strField10, @strField11, @strField12, @strNotes, ISNULL(@bitInactive, 0), ISNULL(@bitIsSubAsset, 0), @lngJourID, ISNULL(@bitIsRevaluationValueActive, 0), ISNULL(@decProfitOrLossOnSale, 0), ISNULL(@decOpeningAccumulatedDepreciation1, 0), ISNULL(@decOpeningAccumulatedDepreciation2, 0), ISNULL(@decOpeningAccumulatedDepreciation3, 0), ISNULL(@decOpeningAccumulatedDepreciation4, 0), ISNULL(@decOpeningAccumulatedDepreciation5, 0), @strBarCode, @strVendorInvoiceNumber, @strDepreciationCode1, @strDepreciationCode2, @strDepreciationCode3, @strDepreciationCode4, @strDepreciationCode5, @intLineNo);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssets_Search]
+    @strAssetCode nvarchar(100) = NULL,
+    @strAssetDesc nvarchar(255) = NULL,
+    @strAssetTypeCode nvarchar(100) = NULL,
+    @uidCenterID uniqueidentifier = NULL,
+    @strProjNumber nvarchar(100) = NULL,
+    @decQuantity decimal(19,4) = NULL,
+    @dteDepreciateFrom datetime = NULL,
+    @strSerialNumber nvarchar(100) = NULL,
+    @strTagNumber nvarchar(100) = NULL,
+    @dteDisposalDate datetime = NULL,
+    @strDisposalCode nvarchar(100) = NULL,
+    @decDisposalAmount decimal(19,4) = NULL,
+    @strVendNumber nvarchar(100) = NULL,
+    @dtePurchaseDate datetime = NULL,
+    @strFinanceMethod nvarchar(100) = NULL,
+    @decIntRate decimal(19,4) = NULL,
+    @intPeriod int = NULL,
+    @strAccNumber nvarchar(100) = NULL,
+    @strCapexOrder nvarchar(100) = NULL,
+    @decPurchasePrice decimal(19,4) = NULL,
+    @decResidualValue decimal(19,4) = NULL,
+    @decInsuredValue decimal(19,4) = NULL,
+    @decSalvageValue decimal(19,4) = NULL,
+    @decReplacementValue decimal(19,4) = NULL,
+    @decDepreciableValue decimal(19,4) = NULL,
+    @dteLastDeprecationDate datetime = NULL,
+    @decRemainingValue decimal(19,4) = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strField7 nvarchar(100) = NULL,
+    @strField8 nvarchar(100) = NULL,
+    @strField9 nvarchar(100) = NULL,
+    @strField10 nvarchar(100) = NULL,
+    @strField11 nvarchar(100) = NULL,
+    @strField12 nvarchar(100) = NULL,
+    @strNotes nvarchar(max) = NULL,
+    @bitInactive bit = NULL,
+    @bitIsSubAsset bit = NULL,
+    @lngJourID bigint = NULL,
+    @decRevaluationValue decimal(19,4) = NULL,
+    @bitIsRevaluationValueActive bit = NULL,
+    @decProfitOrLossOnSale decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation1 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation2 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation3 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation4 decimal(19,4) = NULL,
+    @decOpeningAccumulatedDepreciation5 decimal(19,4) = NULL,
+    @strBarCode nvarchar(100) = NULL,
+    @strVendorInvoiceNumber nvarchar(100) = NULL,
+    @strDepreciationCode1 nvarchar(100) = NULL,
+    @strDepreciationCode2 nvarchar(100) = NULL,
+    @strDepreciationCode3 nvarchar(100) = NULL,
+    @strDepreciationCode4 nvarchar(100) = NULL,
+    @strDepreciationCode5 nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strAssetCode], t.[strAssetDesc], t.[strAssetTypeCode], t.[uidCenterID], t.[strProjNumber], t.[decQuantity], t.[dteDepreciateFrom], t.[strSerialNumber], t.[strTagNumber], t.[dteDisposalDate], t.[strDisposalCode], t.[decDisposalAmount], t.[strVendNumber], t.[dtePurchaseDate], t.[strFinanceMethod], t.[decIntRate], t.[intPeriod], t.[strAccNumber], t.[strCapexOrder], t.[decPurchasePrice], t.[decResidualValue], t.[decInsuredValue], t.[decSalvageValue], t.[decReplacementValue], t.[decDepreciableValue], t.[decRevaluationValue], t.[dteLastDeprecationDate], t.[decRemainingValue], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strNotes], t.[bitInactive], t.[bitIsSubAsset], t.[lngJourID], t.[bitIsRevaluationValueActive], t.[decProfitOrLossOnSale], t.[decOpeningAccumulatedDepreciation1], t.[decOpeningAccumulatedDepreciation2], t.[decOpeningAccumulatedDepreciation3], t.[decOpeningAccumulatedDepreciation4], t.[decOpeningAccumulatedDepreciation5], t.[strBarCode], t.[strVendorInvoiceNumber], t.[strDepreciationCode1], t.[strDepreciationCode2], t.[strDepreciationCode3], t.[strDepreciationCode4], t.[strDepreciationCode5], t.[intLineNo]
+    FROM [dbo].[tblAssets] t
+    WHERE (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@strAssetDesc IS NULL OR t.[strAssetDesc] = @strAssetDesc)
+      AND (@strAssetTypeCode IS NULL OR t.[strAssetTypeCode] = @strAssetTypeCode)
+      AND (@uidCenterID IS NULL OR t.[uidCenterID] = @uidCenterID)
+      AND (@strProjNumber IS NULL OR t.[strProjNumber] = @strProjNumber)
+      AND (@decQuantity IS NULL OR t.[decQuantity] = @decQuantity)
+      AND (@dteDepreciateFrom IS NULL OR t.[dteDepreciateFrom] = @dteDepreciateFrom)
+      AND (@strSerialNumber IS NULL OR t.[strSerialNumber] = @strSerialNumber)
+      AND (@strTagNumber IS NULL OR t.[strTagNumber] = @strTagNumber)
+      AND (@dteDisposalDate IS NULL OR t.[dteDisposalDate] = @dteDisposalDate)
+      AND (@strDisposalCode IS NULL OR t.[strDisposalCode] = @strDisposalCode)
+      AND (@decDisposalAmount IS NULL OR t.[decDisposalAmount] = @decDisposalAmount)
+      AND (@strVendNumber IS NULL OR t.[strVendNumber] = @strVendNumber)
+      AND (@dtePurchaseDate IS NULL OR t.[dtePurchaseDate] = @dtePurchaseDate)
+      AND (@strFinanceMethod IS NULL OR t.[strFinanceMethod] = @strFinanceMethod)
+      AND (@decIntRate IS NULL OR t.[decIntRate] = @decIntRate)
+      AND (@intPeriod IS NULL OR t.[intPeriod] = @intPeriod)
+      AND (@strAccNumber IS NULL OR t.[strAccNumber] = @strAccNumber)
+      AND (@strCapexOrder IS NULL OR t.[strCapexOrder] = @strCapexOrder)
+      AND (@decPurchasePrice IS NULL OR t.[decPurchasePrice] = @decPurchasePrice)
+      AND (@decResidualValue IS NULL OR t.[decResidualValue] = @decResidualValue)
+      AND (@decInsuredValue IS NULL OR t.[decInsuredValue] = @decInsuredValue)
+      AND (@decSalvageValue IS NULL OR t.[decSalvageValue] = @decSalvageValue)
+      AND (@decReplacementValue IS NULL OR t.[decReplacementValue] = @decReplacementValue)
+      AND (@decDepreciableValue IS NULL OR t.[decDepreciableValue] = @decDepreciableValue)
+      AND (@dteLastDeprecationDate IS NULL OR t.[dteLastDeprecationDate] = @dteLastDeprecationDate)
+      AND (@decRemainingValue IS NULL OR t.[decRemainingValue] = @decRemainingValue)
+      AND (@strField1 IS NULL OR t.[strField1] = @strField1)
+      AND (@strField2 IS NULL OR t.[strField2] = @strField2)
+      AND (@strField3 IS NULL OR t.[strField3] = @strField3)
+      AND (@strField4 IS NULL OR t.[strField4] = @strField4)
+      AND (@strField5 IS NULL OR t.[strField5] = @strField5)
+      AND (@strField6 IS NULL OR t.[strField6] = @strField6)
+      AND (@strField7 IS NULL OR t.[strField7] = @strField7)
+      AND (@strField8 IS NULL OR t.[strField8] = @strField8)
+      AND (@strField9 IS NULL OR t.[strField9] = @strField9)
+      AND (@strField10 IS NULL OR t.[strField10] = @strField10)
+      AND (@strField11 IS NULL OR t.[strField11] = @strField11)
+      AND (@strField12 IS NULL OR t.[strField12] = @strField12)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+      AND (@bitIsSubAsset IS NULL OR t.[bitIsSubAsset] = @bitIsSubAsset)
+      AND (@lngJourID IS NULL OR t.[lngJourID] = @lngJourID)
+      AND (@decRevaluationValue IS NULL OR t.[decRevaluationValue] = @decRevaluationValue)
+      AND (@bitIsRevaluationValueActive IS NULL OR t.[bitIsRevaluationValueActive] = @bitIsRevaluationValueActive)
+      AND (@decProfitOrLossOnSale IS NULL OR t.[decProfitOrLossOnSale] = @decProfitOrLossOnSale)
+      AND (@decOpeningAccumulatedDepreciation1 IS NULL OR t.[decOpeningAccumulatedDepreciation1] = @decOpeningAccumulatedDepreciation1)
+      AND (@decOpeningAccumulatedDepreciation2 IS NULL OR t.[decOpeningAccumulatedDepreciation2] = @decOpeningAccumulatedDepreciation2)
+      AND (@decOpeningAccumulatedDepreciation3 IS NULL OR t.[decOpeningAccumulatedDepreciation3] = @decOpeningAccumulatedDepreciation3)
+      AND (@decOpeningAccumulatedDepreciation4 IS NULL OR t.[decOpeningAccumulatedDepreciation4] = @decOpeningAccumulatedDepreciation4)
+      AND (@decOpeningAccumulatedDepreciation5 IS NULL OR t.[decOpeningAccumulatedDepreciation5] = @decOpeningAccumulatedDepreciation5)
+      AND (@strBarCode IS NULL OR t.[strBarCode] = @strBarCode)
+      AND (@strVendorInvoiceNumber IS NULL OR t.[strVendorInvoiceNumber] = @strVendorInvoiceNumber)
+      AND (@strDepreciationCode1 IS NULL OR t.[strDepreciationCode1] = @strDepreciationCode1)
+      AND (@strDepreciationCode2 IS NULL OR t.[strDepreciationCode2] = @strDepreciationCode2)
+      AND (@strDepreciationCode3 IS NULL OR t.[strDepreciationCode3] = @strDepreciationCode3)
+      AND (@strDepreciationCode4 IS NULL OR t.[strDepreciationCode4] = @strDepreciationCode4)
+      AND (@strDepreciationCode5 IS NULL OR t.[strDepreciationCode5] = @strDepreciationCode5)
+    ORDER BY t.[strAssetCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssets_Select]
+    @strAssetCode nvarchar(100) = NULL,
+    @intLineNo int = NULL,
+    @strVendorInvoiceNumber nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strAssetCode], t.[strAssetDesc], t.[strAssetTypeCode], t.[uidCenterID], t.[strProjNumber], t.[decQuantity], t.[dteDepreciateFrom], t.[strSerialNumber], t.[strTagNumber], t.[dteDisposalDate], t.[strDisposalCode], t.[decDisposalAmount], t.[strVendNumber], t.[dtePurchaseDate], t.[strFinanceMethod], t.[decIntRate], t.[intPeriod], t.[strAccNumber], t.[strCapexOrder], t.[decPurchasePrice], t.[decResidualValue], t.[decInsuredValue], t.[decSalvageValue], t.[decReplacementValue], t.[decDepreciableValue], t.[decRevaluationValue], t.[dteLastDeprecationDate], t.[decRemainingValue], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strNotes], t.[bitInactive], t.[bitIsSubAsset], t.[lngJourID], t.[bitIsRevaluationValueActive], t.[decProfitOrLossOnSale], t.[decOpeningAccumulatedDepreciation1], t.[decOpeningAccumulatedDepreciation2], t.[decOpeningAccumulatedDepreciation3], t.[decOpeningAccumulatedDepreciation4], t.[decOpeningAccumulatedDepreciation5], t.[strBarCode], t.[strVendorInvoiceNumber], t.[strDepreciationCode1], t.[strDepreciationCode2], t.[strDepreciationCode3], t.[strDepreciationCode4], t.[strDepreciationCode5], t.[intLineNo]
+    FROM [dbo].[tblAssets] t
+    WHERE t.[strAssetCode] = @strAssetCode AND (@intLineNo IS NULL OR t.[intLineNo] = @intLineNo) AND (@strVendorInvoiceNumber IS NULL OR t.[strVendorInvoiceNumber] = @strVendorInvoiceNumber)
+    ORDER BY t.[strAssetCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetF_Delete]
+    @strAssetCode nvarchar(100) = NULL,
+    @strFileName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetF] WHERE [strAssetCode] = @strAssetCode AND [strFileName] = @strFileName;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetF_Save]
+    @strAssetCode nvarchar(100) = NULL,
+    @strFileName nvarchar(255) = NULL,
+    @dteModified datetime = NULL,
+    @strType nvarchar(100) = NULL,
+    @intSize bigint = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @bitEnc bit = NULL,
+    @imgFile varbinary(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAssetF] WHERE [strAssetCode] = @strAssetCode AND [strFileName] = @strFileName)
+        UPDATE [dbo].[tblAssetF] SET
+            [dteModified] = ISNULL(@dteModified, [dteModified]),
+            [strType] = ISNULL(@strType, [strType]),
+            [intSize] = ISNULL(@intSize, [intSize]),
+            [strUserName] = ISNULL(@strUserName, [strUserName]),
+            [bitEnc] = ISNULL(@bitEnc, [bitEnc]),
+            [imgFile] = ISNULL(@imgFile, [imgFile])
+        WHERE [strAssetCode] = @strAssetCode AND [strFileName] = @strFileName;
+    ELSE
+        INSERT INTO [dbo].[tblAssetF] ([strAssetCode], [strFileName], [dteModified], [strType], [intSize], [strUserName], [bitEnc], [imgFile])
+        VALUES (@strAssetCode, @strFileName, @dteModified, @strType, @intSize, @strUserName, ISNULL(@bitEnc, 0), @imgFile);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetF_Search]
+    @strAssetCode nvarchar(100) = NULL,
+    @strFileName nvarchar(255) = NULL,
+    @dteModified datetime = NULL,
+    @strType nvarchar(100) = NULL,
+    @intSize bigint = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @bitEnc bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strAssetCode], t.[strFileName], t.[dteModified], t.[strType], t.[intSize], t.[strUserName], t.[bitEnc], t.[imgFile]
+    FROM [dbo].[tblAssetF] t
+    WHERE (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@strFileName IS NULL OR t.[strFileName] = @strFileName)
+      AND (@dteModified IS NULL OR t.[dteModified] = @dteModified)
+      AND (@strType IS NULL OR t.[strType] = @strType)
+      AND (@intSize IS NULL OR t.[intSize] = @intSize)
+      AND (@strUserName IS NULL OR t.[strUserName] = @strUserName)
+      AND (@bitEnc IS NULL OR t.[bitEnc] = @bitEnc)
+    ORDER BY t.[strAssetCode], t.[strFileName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetF_Select]
+    @strAssetCode nvarchar(100) = NULL,
+    @strFileName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strAssetCode], t.[strFileName], t.[dteModified], t.[strType], t.[intSize], t.[strUserName], t.[bitEnc], t.[imgFile]
+    FROM [dbo].[tblAssetF] t
+    WHERE t.[strAssetCode] = @strAssetCode AND t.[strFileName] = @strFileName
+    ORDER BY t.[strAssetCode], t.[strFileName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetImg_Save]
+    @Image_ID int = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @imgData varbinary(max) = NULL,
+    @bitDefaultImage bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @Image_ID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetImg] WHERE [Image_ID] = @Image_ID)
+    BEGIN
+        UPDATE [dbo].[tblAssetImg] SET
+            [strAssetCode] = ISNULL(@strAssetCode, [strAssetCode]),
+            [imgData] = ISNULL(@imgData, [imgData]),
+            [bitDefaultImage] = ISNULL(@bitDefaultImage, [bitDefaultImage])
+        WHERE [Image_ID] = @Image_ID;
+        SELECT @Image_ID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblAssetImg] ([strAssetCode], [imgData], [bitDefaultImage])
+        VALUES (@strAssetCode, @imgData, ISNULL(@bitDefaultImage, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetImg_Search]
+    @Image_ID int = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @bitDefaultImage bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[Image_ID], t.[strAssetCode], t.[imgData], t.[bitDefaultImage]
+    FROM [dbo].[tblAssetImg] t
+    WHERE (@Image_ID IS NULL OR t.[Image_ID] = @Image_ID)
+      AND (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@bitDefaultImage IS NULL OR t.[bitDefaultImage] = @bitDefaultImage)
+    ORDER BY t.[Image_ID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocationBuilding_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetLocationBuilding] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocationBuilding_Save]
+    @lngID bigint = NULL,
+    @strBuildingName nvarchar(255) = NULL,
+    @strFloor nvarchar(100) = NULL,
+    @strRoom nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetLocationBuilding] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblAssetLocationBuilding] SET
+            [strBuildingName] = ISNULL(@strBuildingName, [strBuildingName]),
+            [strFloor] = ISNULL(@strFloor, [strFloor]),
+            [strRoom] = ISNULL(@strRoom, [strRoom])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblAssetLocationBuilding] ([strBuildingName], [strFloor], [strRoom])
+        VALUES (@strBuildingName, @strFloor, @strRoom);
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocationBuilding_Search]
+    @lngID bigint = NULL,
+    @strBuildingName nvarchar(255) = NULL,
+    @strFloor nvarchar(100) = NULL,
+    @strRoom nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strBuildingName], t.[strFloor], t.[strRoom]
+    FROM [dbo].[tblAssetLocationBuilding] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strBuildingName IS NULL OR t.[strBuildingName] = @strBuildingName)
+      AND (@strFloor IS NULL OR t.[strFloor] = @strFloor)
+      AND (@strRoom IS NULL OR t.[strRoom] = @strRoom)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocationBuilding_Select]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strBuildingName], t.[strFloor], t.[strRoom]
+    FROM [dbo].[tblAssetLocationBuilding] t
+    WHERE t.[lngID] = @lngID
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocationBuilding_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strBuildingName], t.[strFloor], t.[strRoom]
+    FROM [dbo].[tblAssetLocationBuilding] t
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocation_Save]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteTransferDate datetime = NULL,
+    @strBuilding nvarchar(100) = NULL,
+    @strFloor nvarchar(100) = NULL,
+    @strRoom nvarchar(100) = NULL,
+    @intDept int = NULL,
+    @strCustodian nvarchar(100) = NULL,
+    @strContactNo nvarchar(100) = NULL,
+    @strEmail nvarchar(255) = NULL,
+    @lngBuildingID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetLocation] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblAssetLocation] SET
+            [strAssetCode] = ISNULL(@strAssetCode, [strAssetCode]),
+            [dteTransferDate] = ISNULL(@dteTransferDate, [dteTransferDate]),
+            [strBuilding] = ISNULL(@strBuilding, [strBuilding]),
+            [strFloor] = ISNULL(@strFloor, [strFloor]),
+            [strRoom] = ISNULL(@strRoom, [strRoom]),
+            [intDept] = ISNULL(@intDept, [intDept]),
+            [strCustodian] = ISNULL(@strCustodian, [strCustodian]),
+            [strContactNo] = ISNULL(@strContactNo, [strContactNo]),
+            [strEmail] = ISNULL(@strEmail, [strEmail]),
+            [lngBuildingID] = ISNULL(@lngBuildingID, [lngBuildingID])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblAssetLocation] ([strAssetCode], [dteTransferDate], [strBuilding], [strFloor], [strRoom], [intDept], [strCustodian], [strContactNo], [strEmail], [lngBuildingID])
+        VALUES (@strAssetCode, @dteTransferDate, @strBuilding, @strFloor, @strRoom, @intDept, @strCustodian, @strContactNo, @strEmail, @lngBuildingID);
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocation_Search]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteTransferDate datetime = NULL,
+    @strBuilding nvarchar(100) = NULL,
+    @strFloor nvarchar(100) = NULL,
+    @strRoom nvarchar(100) = NULL,
+    @intDept int = NULL,
+    @strCustodian nvarchar(100) = NULL,
+    @strContactNo nvarchar(100) = NULL,
+    @strEmail nvarchar(255) = NULL,
+    @lngBuildingID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strAssetCode], t.[dteTransferDate], t.[strBuilding], t.[strFloor], t.[strRoom], t.[intDept], t.[strCustodian], t.[strContactNo], t.[strEmail], t.[lngBuildingID]
+    FROM [dbo].[tblAssetLocation] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@dteTransferDate IS NULL OR t.[dteTransferDate] = @dteTransferDate)
+      AND (@strBuilding IS NULL OR t.[strBuilding] = @strBuilding)
+      AND (@strFloor IS NULL OR t.[strFloor] = @strFloor)
+      AND (@strRoom IS NULL OR t.[strRoom] = @strRoom)
+      AND (@intDept IS NULL OR t.[intDept] = @intDept)
+      AND (@strCustodian IS NULL OR t.[strCustodian] = @strCustodian)
+      AND (@strContactNo IS NULL OR t.[strContactNo] = @strContactNo)
+      AND (@strEmail IS NULL OR t.[strEmail] = @strEmail)
+      AND (@lngBuildingID IS NULL OR t.[lngBuildingID] = @lngBuildingID)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetLocation_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetLocation] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetRepairs_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetRepairs] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetRepairs_Save]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteRepairDate datetime = NULL,
+    @strCostCode nvarchar(100) = NULL,
+    @strVendNumber nvarchar(100) = NULL,
+    @strInvPDocID nvarchar(100) = NULL,
+    @decCost decimal(19,4) = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @strPartNumber nvarchar(100) = NULL,
+    @intLineNo int = NULL,
+    @isFromPI bit = NULL,
+    @intAssetCostType int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetRepairs] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblAssetRepairs] SET
+            [strAssetCode] = ISNULL(@strAssetCode, [strAssetCode]),
+            [dteRepairDate] = ISNULL(@dteRepairDate, [dteRepairDate]),
+            [strCostCode] = ISNULL(@strCostCode, [strCostCode]),
+            [strVendNumber] = ISNULL(@strVendNumber, [strVendNumber]),
+            [strInvPDocID] = ISNULL(@strInvPDocID, [strInvPDocID]),
+            [decCost] = ISNULL(@decCost, [decCost]),
+            [strAddInfo] = ISNULL(@strAddInfo, [strAddInfo]),
+            [strPartNumber] = ISNULL(@strPartNumber, [strPartNumber]),
+            [intLineNo] = ISNULL(@intLineNo, [intLineNo]),
+            [intAssetCostType] = ISNULL(@intAssetCostType, [intAssetCostType])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblAssetRepairs] ([strAssetCode], [dteRepairDate], [strCostCode], [strVendNumber], [strInvPDocID], [decCost], [strAddInfo], [strPartNumber], [intLineNo], [intAssetCostType])
+        VALUES (@strAssetCode, @dteRepairDate, @strCostCode, @strVendNumber, @strInvPDocID, ISNULL(@decCost, 0), @strAddInfo, @strPartNumber, @intLineNo, @intAssetCostType);
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetRepairs_Search]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteRepairDate datetime = NULL,
+    @strCostCode nvarchar(100) = NULL,
+    @strVendNumber nvarchar(100) = NULL,
+    @strInvPDocID nvarchar(100) = NULL,
+    @decCost decimal(19,4) = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @strPartNumber nvarchar(100) = NULL,
+    @intLineNo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strAssetCode], t.[dteRepairDate], t.[strCostCode], t.[strVendNumber], t.[strInvPDocID], t.[decCost], t.[strAddInfo], t.[strPartNumber], t.[intLineNo], t.[intAssetCostType]
+    FROM [dbo].[tblAssetRepairs] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@dteRepairDate IS NULL OR t.[dteRepairDate] = @dteRepairDate)
+      AND (@strCostCode IS NULL OR t.[strCostCode] = @strCostCode)
+      AND (@strVendNumber IS NULL OR t.[strVendNumber] = @strVendNumber)
+      AND (@strInvPDocID IS NULL OR t.[strInvPDocID] = @strInvPDocID)
+      AND (@decCost IS NULL OR t.[decCost] = @decCost)
+      AND (@strPartNumber IS NULL OR t.[strPartNumber] = @strPartNumber)
+      AND (@intLineNo IS NULL OR t.[intLineNo] = @intLineNo)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetUsage_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetUsage] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetUsage_Save]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @intYear int = NULL,
+    @intMonth int = NULL,
+    @strUnit nvarchar(100) = NULL,
+    @decFrom decimal(19,4) = NULL,
+    @decTo decimal(19,4) = NULL,
+    @decTotal decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetUsage] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblAssetUsage] SET
+            [strAssetCode] = ISNULL(@strAssetCode, [strAssetCode]),
+            [intYear] = ISNULL(@intYear, [intYear]),
+            [intMonth] = ISNULL(@intMonth, [intMonth]),
+            [strUnit] = ISNULL(@strUnit, [strUnit]),
+            [decFrom] = ISNULL(@decFrom, [decFrom]),
+            [decTo] = ISNULL(@decTo, [decTo]),
+            [decTotal] = ISNULL(@decTotal, [decTotal])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblAssetUsage] ([strAssetCode], [intYear], [intMonth], [strUnit], [decFrom], [decTo], [decTotal])
+        VALUES (@strAssetCode, @intYear, @intMonth, @strUnit, ISNULL(@decFrom, 0), ISNULL(@decTo, 0), ISNULL(@decTotal, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetUsage_Search]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @intYear int = NULL,
+    @intMonth int = NULL,
+    @strUnit nvarchar(100) = NULL,
+    @decFrom decimal(19,4) = NULL,
+    @decTo decimal(19,4) = NULL,
+    @decTotal decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strAssetCode], t.[intYear], t.[intMonth], t.[strUnit], t.[decFrom], t.[decTo], t.[decTotal]
+    FROM [dbo].[tblAssetUsage] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@intYear IS NULL OR t.[intYear] = @intYear)
+      AND (@intMonth IS NULL OR t.[intMonth] = @intMonth)
+      AND (@strUnit IS NULL OR t.[strUnit] = @strUnit)
+      AND (@decFrom IS NULL OR t.[decFrom] = @decFrom)
+      AND (@decTo IS NULL OR t.[decTo] = @decTo)
+      AND (@decTotal IS NULL OR t.[decTotal] = @decTotal)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetsSub_Delete]
+    @strAssetCode nvarchar(100) = NULL,
+    @strSubAssetCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAssetsSub] WHERE [strAssetCode] = @strAssetCode AND [strSubAssetCode] = @strSubAssetCode;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetsSub_Save]
+    @strAssetCode nvarchar(100) = NULL,
+    @strSubAssetCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAssetsSub] WHERE [strAssetCode] = @strAssetCode AND [strSubAssetCode] = @strSubAssetCode)
+        UPDATE [dbo].[tblAssetsSub] SET
+            [strAssetCode] = [strAssetCode], [strSubAssetCode] = [strSubAssetCode]
+        WHERE [strAssetCode] = @strAssetCode AND [strSubAssetCode] = @strSubAssetCode;
+    ELSE
+        INSERT INTO [dbo].[tblAssetsSub] ([strAssetCode], [strSubAssetCode])
+        VALUES (@strAssetCode, @strSubAssetCode);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAssetsSub_Search]
+    @strAssetCode nvarchar(100) = NULL,
+    @strSubAssetCode nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strAssetCode], t.[strSubAssetCode]
+    FROM [dbo].[tblAssetsSub] t
+    WHERE (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@strSubAssetCode IS NULL OR t.[strSubAssetCode] = @strSubAssetCode)
+    ORDER BY t.[strAssetCode], t.[strSubAssetCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationHistory_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDepreciationHistory] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationHistory_Save]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteDepreciationDate datetime = NULL,
+    @decOtherValue1 decimal(19,4) = NULL,
+    @decOtherValue2 decimal(19,4) = NULL,
+    @decOtherValue3 decimal(19,4) = NULL,
+    @decOtherValue4 decimal(19,4) = NULL,
+    @decOtherValue5 decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblDepreciationHistory] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblDepreciationHistory] SET
+            [strAssetCode] = ISNULL(@strAssetCode, [strAssetCode]),
+            [dteDepreciationDate] = ISNULL(@dteDepreciationDate, [dteDepreciationDate]),
+            [decOtherValue1] = ISNULL(@decOtherValue1, [decOtherValue1]),
+            [decOtherValue2] = ISNULL(@decOtherValue2, [decOtherValue2]),
+            [decOtherValue3] = ISNULL(@decOtherValue3, [decOtherValue3]),
+            [decOtherValue4] = ISNULL(@decOtherValue4, [decOtherValue4]),
+            [decOtherValue5] = ISNULL(@decOtherValue5, [decOtherValue5])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblDepreciationHistory] ([strAssetCode], [dteDepreciationDate], [decOtherValue1], [decOtherValue2], [decOtherValue3], [decOtherValue4], [decOtherValue5])
+        VALUES (@strAssetCode, @dteDepreciationDate, ISNULL(@decOtherValue1, 0), ISNULL(@decOtherValue2, 0), ISNULL(@decOtherValue3, 0), ISNULL(@decOtherValue4, 0), ISNULL(@decOtherValue5, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationHistory_Search]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteDepreciationDate datetime = NULL,
+    @decOtherValue1 decimal(19,4) = NULL,
+    @decOtherValue2 decimal(19,4) = NULL,
+    @decOtherValue3 decimal(19,4) = NULL,
+    @decOtherValue4 decimal(19,4) = NULL,
+    @decOtherValue5 decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strAssetCode], t.[dteDepreciationDate], t.[decOtherValue1], t.[decOtherValue2], t.[decOtherValue3], t.[decOtherValue4], t.[decOtherValue5]
+    FROM [dbo].[tblDepreciationHistory] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@dteDepreciationDate IS NULL OR t.[dteDepreciationDate] = @dteDepreciationDate)
+      AND (@decOtherValue1 IS NULL OR t.[decOtherValue1] = @decOtherValue1)
+      AND (@decOtherValue2 IS NULL OR t.[decOtherValue2] = @decOtherValue2)
+      AND (@decOtherValue3 IS NULL OR t.[decOtherValue3] = @decOtherValue3)
+      AND (@decOtherValue4 IS NULL OR t.[decOtherValue4] = @decOtherValue4)
+      AND (@decOtherValue5 IS NULL OR t.[decOtherValue5] = @decOtherValue5)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDepreciationHistory_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strAssetCode], t.[dteDepreciationDate], t.[decOtherValue1], t.[decOtherValue2], t.[decOtherValue3], t.[decOtherValue4], t.[decOtherValue5]
+    FROM [dbo].[tblDepreciationHistory] t
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccounts_Search]
+    @intGLNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL,
+    @bitInactive bit = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBank bit = NULL,
+    @bitRecon bit = NULL,
+    @bitInventory bit = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @bitLinkREarnings bit = NULL,
+    @bitLinkCEarnings bit = NULL,
+    @bitLinkAP bit = NULL,
+    @bitLinkPurDisc bit = NULL,
+    @bitLinkAR bit = NULL,
+    @bitLinkSalesDisc bit = NULL,
+    @bitLinkAssCosts bit = NULL,
+    @bitLinkAdjWriteOff bit = NULL,
+    @bitIsLinkedAccount bit = NULL,
+    @bitDefBank bit = NULL,
+    @bitLinkDeposit bit = NULL,
+    @bitLinkPrePay bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @bitLinkExc bit = NULL,
+    @bitAllowCenters bit = NULL,
+    @intCheqNumber bigint = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL,
+    @bitLinkGRV bit = NULL,
+    @bitLinkAddCost bit = NULL,
+    @bitLinkDelAdvice bit = NULL,
+    @bitLinkWIP bit = NULL,
+    @bitLinkManStandardCost bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intGLNumber], t.[strDesc], t.[intAccType], t.[intGroupCode], t.[intAccClass], t.[bitInactive], t.[decOpenBalance], t.[decBalance], t.[decLYOpenBalance], t.[decLYEndBalance], t.[bitBank], t.[bitRecon], t.[bitInventory], t.[bitBudget], t.[bitUsed], t.[bitUsedLY], t.[bitLinkREarnings], t.[bitLinkCEarnings], t.[bitLinkAP], t.[bitLinkPurDisc], t.[bitLinkAR], t.[bitLinkSalesDisc], t.[bitLinkAssCosts], t.[bitLinkAdjWriteOff], t.[bitIsLinkedAccount], t.[bitDefBank], t.[bitLinkDeposit], t.[bitLinkPrePay], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[bitLinkExc], t.[bitAllowCenters], t.[intCheqNumber], t.[strCurrency], t.[decOpenBalanceF], t.[decBalanceF], t.[decLYOpenBalanceF], t.[decLYEndBalanceF], t.[bitLinkGRV], t.[bitLinkAddCost], t.[bitLinkDelAdvice], t.[bitLinkWIP], t.[bitLinkManStandardCost]
+    FROM [dbo].[tblAccounts] t
+    WHERE (@intGLNumber IS NULL OR t.[intGLNumber] = @intGLNumber)
+      AND (@strDesc IS NULL OR t.[strDesc] = @strDesc)
+      AND (@intAccType IS NULL OR t.[intAccType] = @intAccType)
+      AND (@intGroupCode IS NULL OR t.[intGroupCode] = @intGroupCode)
+      AND (@intAccClass IS NULL OR t.[intAccClass] = @intAccClass)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+      AND (@decOpenBalance IS NULL OR t.[decOpenBalance] = @decOpenBalance)
+      AND (@decBalance IS NULL OR t.[decBalance] = @decBalance)
+      AND (@decLYOpenBalance IS NULL OR t.[decLYOpenBalance] = @decLYOpenBalance)
+      AND (@decLYEndBalance IS NULL OR t.[decLYEndBalance] = @decLYEndBalance)
+      AND (@bitBank IS NULL OR t.[bitBank] = @bitBank)
+      AND (@bitRecon IS NULL OR t.[bitRecon] = @bitRecon)
+      AND (@bitInventory IS NULL OR t.[bitInventory] = @bitInventory)
+      AND (@bitBudget IS NULL OR t.[bitBudget] = @bitBudget)
+      AND (@bitUsed IS NULL OR t.[bitUsed] = @bitUsed)
+      AND (@bitUsedLY IS NULL OR t.[bitUsedLY] = @bitUsedLY)
+      AND (@bitLinkREarnings IS NULL OR t.[bitLinkREarnings] = @bitLinkREarnings)
+      AND (@bitLinkCEarnings IS NULL OR t.[bitLinkCEarnings] = @bitLinkCEarnings)
+      AND (@bitLinkAP IS NULL OR t.[bitLinkAP] = @bitLinkAP)
+      AND (@bitLinkPurDisc IS NULL OR t.[bitLinkPurDisc] = @bitLinkPurDisc)
+      AND (@bitLinkAR IS NULL OR t.[bitLinkAR] = @bitLinkAR)
+      AND (@bitLinkSalesDisc IS NULL OR t.[bitLinkSalesDisc] = @bitLinkSalesDisc)
+      AND (@bitLinkAssCosts IS NULL OR t.[bitLinkAssCosts] = @bitLinkAssCosts)
+      AND (@bitLinkAdjWriteOff IS NULL OR t.[bitLinkAdjWriteOff] = @bitLinkAdjWriteOff)
+      AND (@bitIsLinkedAccount IS NULL OR t.[bitIsLinkedAccount] = @bitIsLinkedAccount)
+      AND (@bitDefBank IS NULL OR t.[bitDefBank] = @bitDefBank)
+      AND (@bitLinkDeposit IS NULL OR t.[bitLinkDeposit] = @bitLinkDeposit)
+      AND (@bitLinkPrePay IS NULL OR t.[bitLinkPrePay] = @bitLinkPrePay)
+      AND (@strField1 IS NULL OR t.[strField1] = @strField1)
+      AND (@strField2 IS NULL OR t.[strField2] = @strField2)
+      AND (@strField3 IS NULL OR t.[strField3] = @strField3)
+      AND (@strField4 IS NULL OR t.[strField4] = @strField4)
+      AND (@strField5 IS NULL OR t.[strField5] = @strField5)
+      AND (@strField6 IS NULL OR t.[strField6] = @strField6)
+      AND (@bitLinkExc IS NULL OR t.[bitLinkExc] = @bitLinkExc)
+      AND (@bitAllowCenters IS NULL OR t.[bitAllowCenters] = @bitAllowCenters)
+      AND (@intCheqNumber IS NULL OR t.[intCheqNumber] = @intCheqNumber)
+      AND (@strCurrency IS NULL OR t.[strCurrency] = @strCurrency)
+      AND (@decOpenBalanceF IS NULL OR t.[decOpenBalanceF] = @decOpenBalanceF)
+      AND (@decBalanceF IS NULL OR t.[decBalanceF] = @decBalanceF)
+      AND (@decLYOpenBalanceF IS NULL OR t.[decLYOpenBalanceF] = @decLYOpenBalanceF)
+      AND (@decLYEndBalanceF IS NULL OR t.[decLYEndBalanceF] = @decLYEndBalanceF)
+      AND (@bitLinkGRV IS NULL OR t.[bitLinkGRV] = @bitLinkGRV)
+      AND (@bitLinkAddCost IS NULL OR t.[bitLinkAddCost] = @bitLinkAddCost)
+      AND (@bitLinkDelAdvice IS NULL OR t.[bitLinkDelAdvice] = @bitLinkDelAdvice)
+      AND (@bitLinkWIP IS NULL OR t.[bitLinkWIP] = @bitLinkWIP)
+      AND (@bitLinkManStandardCost IS NULL OR t.[bitLinkManStandardCost] = @bitLinkManStandardCost)
+    ORDER BY t.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccounts_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intGLNumber], t.[strDesc], t.[intAccType], t.[intGroupCode], t.[intAccClass], t.[bitInactive], t.[decOpenBalance], t.[decBalance], t.[decLYOpenBalance], t.[decLYEndBalance], t.[bitBank], t.[bitRecon], t.[bitInventory], t.[bitBudget], t.[bitUsed], t.[bitUsedLY], t.[bitLinkREarnings], t.[bitLinkCEarnings], t.[bitLinkAP], t.[bitLinkPurDisc], t.[bitLinkAR], t.[bitLinkSalesDisc], t.[bitLinkAssCosts], t.[bitLinkAdjWriteOff], t.[bitIsLinkedAccount], t.[bitDefBank], t.[bitLinkDeposit], t.[bitLinkPrePay], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[bitLinkExc], t.[bitAllowCenters], t.[intCheqNumber], t.[strCurrency], t.[decOpenBalanceF], t.[decBalanceF], t.[decLYOpenBalanceF], t.[decLYEndBalanceF], t.[bitLinkGRV], t.[bitLinkAddCost], t.[bitLinkDelAdvice], t.[bitLinkWIP], t.[bitLinkManStandardCost]
+    FROM [dbo].[tblAccounts] t
+    ORDER BY t.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccounts_Save]
+    @intGLNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL,
+    @bitInactive bit = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBank bit = NULL,
+    @bitRecon bit = NULL,
+    @bitInventory bit = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @bitLinkREarnings bit = NULL,
+    @bitLinkCEarnings bit = NULL,
+    @bitLinkAP bit = NULL,
+    @bitLinkPurDisc bit = NULL,
+    @bitLinkAR bit = NULL,
+    @bitLinkSalesDisc bit = NULL,
+    @bitLinkAssCosts bit = NULL,
+    @bitLinkAdjWriteOff bit = NULL,
+    @bitIsLinkedAccount bit = NULL,
+    @bitDefBank bit = NULL,
+    @bitLinkDeposit bit = NULL,
+    @bitLinkPrePay bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @bitLinkExc bit = NULL,
+    @bitAllowCenters bit = NULL,
+    @intCheqNumber bigint = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL,
+    @bitLinkGRV bit = NULL,
+    @bitLinkAddCost bit = NULL,
+    @bitLinkDelAdvice bit = NULL,
+    @bitLinkWIP bit = NULL,
+    @bitLinkManStandardCost bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @intGLNumber)
+        UPDATE [dbo].[tblAccounts] SET
+            [strDesc] = ISNULL(@strDesc, [strDesc]),
+            [intAccType] = ISNULL(@intAccType, [intAccType]),
+            [intGroupCode] = ISNULL(@intGroupCode, [intGroupCode]),
+            [intAccClass] = ISNULL(@intAccClass, [intAccClass]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive]),
+            [decOpenBalance] = ISNULL(@decOpenBalance, [decOpenBalance]),
+            [decBalance] = ISNULL(@decBalance, [decBalance]),
+            [decLYOpenBalance] = ISNULL(@decLYOpenBalance, [decLYOpenBalance]),
+            [decLYEndBalance] = ISNULL(@decLYEndBalance, [decLYEndBalance]),
+            [bitBank] = ISNULL(@bitBank, [bitBank]),
+            [bitRecon] = ISNULL(@bitRecon, [bitRecon]),
+            [bitInventory] = ISNULL(@bitInventory, [bitInventory]),
+            [bitBudget] = ISNULL(@bitBudget, [bitBudget]),
+            [bitUsed] = ISNULL(@bitUsed, [bitUsed]),
+            [bitUsedLY] = ISNULL(@bitUsedLY, [bitUsedLY]),
+            [bitLinkREarnings] = ISNULL(@bitLinkREarnings, [bitLinkREarnings]),
+            [bitLinkCEarnings] = ISNULL(@bitLinkCEarnings, [bitLinkCEarnings]),
+            [bitLinkAP] = ISNULL(@bitLinkAP, [bitLinkAP]),
+            [bitLinkPurDisc] = ISNULL(@bitLinkPurDisc, [bitLinkPurDisc]),
+            [bitLinkAR] = ISNULL(@bitLinkAR, [bitLinkAR]),
+            [bitLinkSalesDisc] = ISNULL(@bitLinkSalesDisc, [bitLinkSalesDisc]),
+            [bitLinkAssCosts] = ISNULL(@bitLinkAssCosts, [bitLinkAssCosts]),
+            [bitLinkAdjWriteOff] = ISNULL(@bitLinkAdjWriteOff, [bitLinkAdjWriteOff]),
+            [bitIsLinkedAccount] = ISNULL(@bitIsLinkedAccount, [bitIsLinkedAccount]),
+            [bitDefBank] = ISNULL(@bitDefBank, [bitDefBank]),
+            [bitLinkDeposit] = ISNULL(@bitLinkDeposit, [bitLinkDeposit]),
+            [bitLinkPrePay] = ISNULL(@bitLinkPrePay, [bitLinkPrePay]),
+            [strField1] = ISNULL(@strField1, [strField1]),
+            [strField2] = ISNULL(@strField2, [strField2]),
+            [strField3] = ISNULL(@strField3, [strField3]),
+            [strField4] = ISNULL(@strField4, [strField4]),
+            [strField5] = ISNULL(@strField5, [strField5]),
+            [strField6] = ISNULL(@strField6, [strField6]),
+            [bitLinkExc] = ISNULL(@bitLinkExc, [bitLinkExc]),
+            [bitAllowCenters] = ISNULL(@bitAllowCenters, [bitAllowCenters]),
+            [intCheqNumber] = ISNULL(@intCheqNumber, [intCheqNumber]),
+            [strCurrency] = ISNULL(@strCurrency, [strCurrency]),
+            [decOpenBalanceF] = ISNULL(@decOpenBalanceF, [decOpenBalanceF]),
+            [decBalanceF] = ISNULL(@decBalanceF, [decBalanceF]),
+            [decLYOpenBalanceF] = ISNULL(@decLYOpenBalanceF, [decLYOpenBalanceF]),
+            [decLYEndBalanceF] = ISNULL(@decLYEndBalanceF, [decLYEndBalanceF]),
+            [bitLinkGRV] = ISNULL(@bitLinkGRV, [bitLinkGRV]),
+            [bitLinkAddCost] = ISNULL(@bitLinkAddCost, [bitLinkAddCost]),
+            [bitLinkDelAdvice] = ISNULL(@bitLinkDelAdvice, [bitLinkDelAdvice]),
+            [bitLinkWIP] = ISNULL(@bitLinkWIP, [bitLinkWIP]),
+            [bitLinkManStandardCost] = ISNULL(@bitLinkManStandardCost, [bitLinkManStandardCost])
+        WHERE [intGLNumber] = @intGLNumber;
+    ELSE
+        INSERT INTO [dbo].[tblAccounts] ([intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost])
+        VALUES (@intGLNumber, @strDesc, @intAccType, @intGroupCode, @intAccClass, ISNULL(@bitInactive, 0), ISNULL(@decOpenBalance, 0), ISNULL(@decBalance, 0), ISNULL(@decLYOpenBalance, 0), ISNULL(@decLYEndBalance, 0), ISNULL(@bitBank, 0), ISNULL(@bitRecon, 0), ISNULL(@bitInventory, 0), ISNULL(@bitBudget, 0), ISNULL(@bitUsed, 0), ISNULL(@bitUsedLY, 0), ISNULL(@bitLinkREarnings, 0), ISNULL(@bitLinkCEarnings, 0), ISNULL(@bitLinkAP, 0), ISNULL(@bitLinkPurDisc, 0), ISNULL(@bitLinkAR, 0), ISNULL(@bitLinkSalesDisc, 0), ISNULL(@bitLinkAssCosts, 0), ISNULL(@bitLinkAdjWriteOff, 0), ISNULL(@bitIsLinkedAccount, 0), ISNULL(@bitDefBank, 0), ISNULL(@bitLinkDeposit, 0), ISNULL(@bitLinkPrePay, 0), @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, ISNULL(@bitLinkExc, 0), ISNULL(@bitAllowCenters, 0), @intCheqNumber, @strCurrency, ISNULL(@decOpenBalanceF, 0), ISNULL(@decBalanceF, 0), ISNULL(@decLYOpenBalanceF, 0), ISNULL(@decLYEndBalanceF, 0), ISNULL(@bitLinkGRV, 0), ISNULL(@bitLinkAddCost, 0), ISNULL(@bitLinkDelAdvice, 0), ISNULL(@bitLinkWIP, 0), ISNULL(@bitLinkManStandardCost, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccounts_Select]
+    @intGLNumber nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intGLNumber], t.[strDesc], t.[intAccType], t.[intGroupCode], t.[intAccClass], t.[bitInactive], t.[decOpenBalance], t.[decBalance], t.[decLYOpenBalance], t.[decLYEndBalance], t.[bitBank], t.[bitRecon], t.[bitInventory], t.[bitBudget], t.[bitUsed], t.[bitUsedLY], t.[bitLinkREarnings], t.[bitLinkCEarnings], t.[bitLinkAP], t.[bitLinkPurDisc], t.[bitLinkAR], t.[bitLinkSalesDisc], t.[bitLinkAssCosts], t.[bitLinkAdjWriteOff], t.[bitIsLinkedAccount], t.[bitDefBank], t.[bitLinkDeposit], t.[bitLinkPrePay], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[bitLinkExc], t.[bitAllowCenters], t.[intCheqNumber], t.[strCurrency], t.[decOpenBalanceF], t.[decBalanceF], t.[decLYOpenBalanceF], t.[decLYEndBalanceF], t.[bitLinkGRV], t.[bitLinkAddCost], t.[bitLinkDelAdvice], t.[bitLinkWIP], t.[bitLinkManStandardCost]
+    FROM [dbo].[tblAccounts] t
+    WHERE t.[intGLNumber] = @intGLNumber
+    ORDER BY t.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsLegend_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intAccType], t.[intGLNumberFrom], t.[intGLNumberTo]
+    FROM [dbo].[tblAccountsLegend] t
+    ORDER BY t.[intAccType];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsLegend_Select]
+    @intAccType int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intAccType], t.[intGLNumberFrom], t.[intGLNumberTo]
+    FROM [dbo].[tblAccountsLegend] t
+    WHERE t.[intAccType] = @intAccType
+    ORDER BY t.[intAccType];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsLegend_Search]
+    @intAccType int = NULL,
+    @intGLNumberFrom int = NULL,
+    @intGLNumberTo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intAccType], t.[intGLNumberFrom], t.[intGLNumberTo]
+    FROM [dbo].[tblAccountsLegend] t
+    WHERE (@intAccType IS NULL OR t.[intAccType] = @intAccType)
+      AND (@intGLNumberFrom IS NULL OR t.[intGLNumberFrom] = @intGLNumberFrom)
+      AND (@intGLNumberTo IS NULL OR t.[intGLNumberTo] = @intGLNumberTo)
+    ORDER BY t.[intAccType];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsLegend_Save]
+    @intAccType int = NULL,
+    @intGLNumberFrom int = NULL,
+    @intGLNumberTo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAccountsLegend] WHERE [intAccType] = @intAccType)
+        UPDATE [dbo].[tblAccountsLegend] SET
+            [intGLNumberFrom] = ISNULL(@intGLNumberFrom, [intGLNumberFrom]),
+            [intGLNumberTo] = ISNULL(@intGLNumberTo, [intGLNumberTo])
+        WHERE [intAccType] = @intAccType;
+    ELSE
+        INSERT INTO [dbo].[tblAccountsLegend] ([intAccType], [intGLNumberFrom], [intGLNumberTo])
+        VALUES (@intAccType, @intGLNumberFrom, @intGLNumberTo);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsLegend_Delete]
+    @intAccType int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAccountsLegend] WHERE [intAccType] = @intAccType;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsSec_Save]
+    @intGLNumber nvarchar(50) = NULL,
+    @strUserName nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAccountsSec] WHERE [intGLNumber] = @intGLNumber AND [strUserName] = @strUserName)
+        UPDATE [dbo].[tblAccountsSec] SET
+            [intGLNumber] = [intGLNumber], [strUserName] = [strUserName]
+        WHERE [intGLNumber] = @intGLNumber AND [strUserName] = @strUserName;
+    ELSE
+        INSERT INTO [dbo].[tblAccountsSec] ([intGLNumber], [strUserName])
+        VALUES (@intGLNumber, @strUserName);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsSec_Delete]
+    @intGLNumber nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblAccountsSec] WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountsDept_Save]
+    @intGLNumber nvarchar(50) = NULL,
+    @intDept int = NULL,
+    @strAcctDept nvarchar(100) = NULL,
+    @decOpenBalance decimal(19,4) = NULL,
+    @decBalance decimal(19,4) = NULL,
+    @decLYOpenBalance decimal(19,4) = NULL,
+    @decLYEndBalance decimal(19,4) = NULL,
+    @bitBudget bit = NULL,
+    @bitUsed bit = NULL,
+    @bitUsedLY bit = NULL,
+    @decOpenBalanceF decimal(19,4) = NULL,
+    @decBalanceF decimal(19,4) = NULL,
+    @decLYOpenBalanceF decimal(19,4) = NULL,
+    @decLYEndBalanceF decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAccountsDept] WHERE [intGLNumber] = @intGLNumber AND [intDept] = @intDept)
+        UPDATE [dbo].[tblAccountsDept] SET
+            [strAcctDept] = ISNULL(@strAcctDept, [strAcctDept]),
+            [decOpenBalance] = ISNULL(@decOpenBalance, [decOpenBalance]),
+            [decBalance] = ISNULL(@decBalance, [decBalance]),
+            [decLYOpenBalance] = ISNULL(@decLYOpenBalance, [decLYOpenBalance]),
+            [decLYEndBalance] = ISNULL(@decLYEndBalance, [decLYEndBalance]),
+            [bitBudget] = ISNULL(@bitBudget, [bitBudget]),
+            [bitUsed] = ISNULL(@bitUsed, [bitUsed]),
+            [bitUsedLY] = ISNULL(@bitUsedLY, [bitUsedLY]),
+            [decOpenBalanceF] = ISNULL(@decOpenBalanceF, [decOpenBalanceF]),
+            [decBalanceF] = ISNULL(@decBalanceF, [decBalanceF]),
+            [decLYOpenBalanceF] = ISNULL(@decLYOpenBalanceF, [decLYOpenBalanceF]),
+            [decLYEndBalanceF] = ISNULL(@decLYEndBalanceF, [decLYEndBalanceF])
+        WHERE [intGLNumber] = @intGLNumber AND [intDept] = @intDept;
+    ELSE
+        INSERT INTO [dbo].[tblAccountsDept] ([intGLNumber], [intDept], [strAcctDept], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBudget], [bitUsed], [bitUsedLY], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF])
+        VALUES (@intGLNumber, @intDept, @strAcctDept, ISNULL(@decOpenBalance, 0), ISNULL(@decBalance, 0), ISNULL(@decLYOpenBalance, 0), ISNULL(@decLYEndBalance, 0), ISNULL(@bitBudget, 0), ISNULL(@bitUsed, 0), ISNULL(@bitUsedLY, 0), ISNULL(@decOpenBalanceF, 0), ISNULL(@decBalanceF, 0), ISNULL(@decLYOpenBalanceF, 0), ISNULL(@decLYEndBalanceF, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustPostDatedCheque_Search]
+    @lngID bigint = NULL,
+    @strCustName nvarchar(255) = NULL,
+    @dteChequeDate datetime = NULL,
+    @strChequeNumber nvarchar(100) = NULL,
+    @decAmount decimal(19,4) = NULL,
+    @dteDepositDate datetime = NULL,
+    @bitIsDeposited bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strCustName], t.[dteChequeDate], t.[strChequeNumber], t.[decAmount], t.[dteDepositDate], t.[bitIsDeposited]
+    FROM [dbo].[tblCustPostDatedCheque] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strCustName IS NULL OR t.[strCustName] = @strCustName)
+      AND (@dteChequeDate IS NULL OR t.[dteChequeDate] = @dteChequeDate)
+      AND (@strChequeNumber IS NULL OR t.[strChequeNumber] = @strChequeNumber)
+      AND (@decAmount IS NULL OR t.[decAmount] = @decAmount)
+      AND (@dteDepositDate IS NULL OR t.[dteDepositDate] = @dteDepositDate)
+      AND (@bitIsDeposited IS NULL OR t.[bitIsDeposited] = @bitIsDeposited)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustPostDatedCheque_Select]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strCustName], t.[dteChequeDate], t.[strChequeNumber], t.[decAmount], t.[dteDepositDate], t.[bitIsDeposited]
+    FROM [dbo].[tblCustPostDatedCheque] t
+    WHERE t.[lngID] = @lngID
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustPostDatedCheque_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strCustName], t.[dteChequeDate], t.[strChequeNumber], t.[decAmount], t.[dteDepositDate], t.[bitIsDeposited]
+    FROM [dbo].[tblCustPostDatedCheque] t
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustPostDatedCheque_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblCustPostDatedCheque] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustPostDatedCheque_Save]
+    @lngID bigint = NULL,
+    @strCustName nvarchar(255) = NULL,
+    @dteChequeDate datetime = NULL,
+    @strChequeNumber nvarchar(100) = NULL,
+    @decAmount decimal(19,4) = NULL,
+    @dteDepositDate datetime = NULL,
+    @bitIsDeposited bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblCustPostDatedCheque] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblCustPostDatedCheque] SET
+            [strCustName] = ISNULL(@strCustName, [strCustName]),
+            [dteChequeDate] = ISNULL(@dteChequeDate, [dteChequeDate]),
+            [strChequeNumber] = ISNULL(@strChequeNumber, [strChequeNumber]),
+            [decAmount] = ISNULL(@decAmount, [decAmount]),
+            [dteDepositDate] = ISNULL(@dteDepositDate, [dteDepositDate]),
+            [bitIsDeposited] = ISNULL(@bitIsDeposited, [bitIsDeposited])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblCustPostDatedCheque] ([strCustName], [dteChequeDate], [strChequeNumber], [decAmount], [dteDepositDate], [bitIsDeposited])
+        VALUES (@strCustName, @dteChequeDate, @strChequeNumber, ISNULL(@decAmount, 0), @dteDepositDate, ISNULL(@bitIsDeposited, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendPostDatedCheque_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblVendPostDatedCheque] WHERE [lngID] = @lngID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendPostDatedCheque_Save]
+    @lngID bigint = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @dteChequeDate datetime = NULL,
+    @strChequeNumber nvarchar(100) = NULL,
+    @decAmount decimal(19,4) = NULL,
+    @dteDepositDate datetime = NULL,
+    @bitIsDeposited bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblVendPostDatedCheque] WHERE [lngID] = @lngID)
+    BEGIN
+        UPDATE [dbo].[tblVendPostDatedCheque] SET
+            [strVendName] = ISNULL(@strVendName, [strVendName]),
+            [dteChequeDate] = ISNULL(@dteChequeDate, [dteChequeDate]),
+            [strChequeNumber] = ISNULL(@strChequeNumber, [strChequeNumber]),
+            [decAmount] = ISNULL(@decAmount, [decAmount]),
+            [dteDepositDate] = ISNULL(@dteDepositDate, [dteDepositDate]),
+            [bitIsDeposited] = ISNULL(@bitIsDeposited, [bitIsDeposited])
+        WHERE [lngID] = @lngID;
+        SELECT @lngID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblVendPostDatedCheque] ([strVendName], [dteChequeDate], [strChequeNumber], [decAmount], [dteDepositDate], [bitIsDeposited])
+        VALUES (@strVendName, @dteChequeDate, @strChequeNumber, ISNULL(@decAmount, 0), @dteDepositDate, ISNULL(@bitIsDeposited, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendPostDatedCheque_Search]
+    @lngID bigint = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @dteChequeDate datetime = NULL,
+    @strChequeNumber nvarchar(100) = NULL,
+    @decAmount decimal(19,4) = NULL,
+    @dteDepositDate datetime = NULL,
+    @bitIsDeposited bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strVendName], t.[dteChequeDate], t.[strChequeNumber], t.[decAmount], t.[dteDepositDate], t.[bitIsDeposited]
+    FROM [dbo].[tblVendPostDatedCheque] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strVendName IS NULL OR t.[strVendName] = @strVendName)
+      AND (@dteChequeDate IS NULL OR t.[dteChequeDate] = @dteChequeDate)
+      AND (@strChequeNumber IS NULL OR t.[strChequeNumber] = @strChequeNumber)
+      AND (@decAmount IS NULL OR t.[decAmount] = @decAmount)
+      AND (@dteDepositDate IS NULL OR t.[dteDepositDate] = @dteDepositDate)
+      AND (@bitIsDeposited IS NULL OR t.[bitIsDeposited] = @bitIsDeposited)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendPostDatedCheque_Select]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strVendName], t.[dteChequeDate], t.[strChequeNumber], t.[decAmount], t.[dteDepositDate], t.[bitIsDeposited]
+    FROM [dbo].[tblVendPostDatedCheque] t
+    WHERE t.[lngID] = @lngID
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendPostDatedCheque_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strVendName], t.[dteChequeDate], t.[strChequeNumber], t.[decAmount], t.[dteDepositDate], t.[bitIsDeposited]
+    FROM [dbo].[tblVendPostDatedCheque] t
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDocuments_Delete]
+    @lngDocumentID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblDocuments] WHERE [lngDocumentID] = @lngDocumentID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDocuments_Save]
+    @lngDocumentID bigint = NULL,
+    @strDocumentNumber nvarchar(100) = NULL,
+    @strFileName nvarchar(255) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @strExtension nvarchar(100) = NULL,
+    @varFile varbinary(max) = NULL,
+    @dteModified datetime = NULL,
+    @strType nvarchar(100) = NULL,
+    @intSize bigint = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @bitEnc bit = NULL,
+    @intAttachOn int = NULL,
+    @bitItemLine bit = NULL,
+    @intLineNo int = NULL,
+    @bitPosted bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngDocumentID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblDocuments] WHERE [lngDocumentID] = @lngDocumentID)
+    BEGIN
+        UPDATE [dbo].[tblDocuments] SET
+            [strDocumentNumber] = ISNULL(@strDocumentNumber, [strDocumentNumber]),
+            [strFileName] = ISNULL(@strFileName, [strFileName]),
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [strExtension] = ISNULL(@strExtension, [strExtension]),
+            [varFile] = ISNULL(@varFile, [varFile]),
+            [dteModified] = ISNULL(@dteModified, [dteModified]),
+            [strType] = ISNULL(@strType, [strType]),
+            [intSize] = ISNULL(@intSize, [intSize]),
+            [strUserName] = ISNULL(@strUserName, [strUserName]),
+            [bitEnc] = ISNULL(@bitEnc, [bitEnc]),
+            [intAttachOn] = ISNULL(@intAttachOn, [intAttachOn]),
+            [bitItemLine] = ISNULL(@bitItemLine, [bitItemLine]),
+            [intLineNo] = ISNULL(@intLineNo, [intLineNo]),
+            [bitPosted] = ISNULL(@bitPosted, [bitPosted])
+        WHERE [lngDocumentID] = @lngDocumentID;
+        SELECT @lngDocumentID;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblDocuments] ([strDocumentNumber], [strFileName], [strDescription], [strExtension], [varFile], [dteModified], [strType], [intSize], [strUserName], [bitEnc], [intAttachOn], [bitItemLine], [intLineNo], [bitPosted])
+        VALUES (@strDocumentNumber, @strFileName, @strDescription, @strExtension, @varFile, @dteModified, @strType, @intSize, @strUserName, ISNULL(@bitEnc, 0), @intAttachOn, ISNULL(@bitItemLine, 0), @intLineNo, ISNULL(@bitPosted, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prDocuments_Search]
+    @lngDocumentID bigint = NULL,
+    @strDocumentNumber nvarchar(100) = NULL,
+    @strFileName nvarchar(255) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @strExtension nvarchar(100) = NULL,
+    @varFile varbinary(max) = NULL,
+    @dteModified datetime = NULL,
+    @strType nvarchar(100) = NULL,
+    @intSize bigint = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @bitEnc bit = NULL,
+    @intAttachOn int = NULL,
+    @bitItemLine bit = NULL,
+    @bitPosted bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngDocumentID], t.[strDocumentNumber], t.[strFileName], t.[strDescription], t.[strExtension], t.[varFile], t.[dteModified], t.[strType], t.[intSize], t.[strUserName], t.[bitEnc], t.[intAttachOn], t.[bitItemLine], t.[intLineNo], t.[bitPosted]
+    FROM [dbo].[tblDocuments] t
+    WHERE (@lngDocumentID IS NULL OR t.[lngDocumentID] = @lngDocumentID)
+      AND (@strDocumentNumber IS NULL OR t.[strDocumentNumber] = @strDocumentNumber)
+      AND (@strFileName IS NULL OR t.[strFileName] = @strFileName)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@strExtension IS NULL OR t.[strExtension] = @strExtension)
+      AND (@dteModified IS NULL OR t.[dteModified] = @dteModified)
+      AND (@strType IS NULL OR t.[strType] = @strType)
+      AND (@intSize IS NULL OR t.[intSize] = @intSize)
+      AND (@strUserName IS NULL OR t.[strUserName] = @strUserName)
+      AND (@bitEnc IS NULL OR t.[bitEnc] = @bitEnc)
+      AND (@intAttachOn IS NULL OR t.[intAttachOn] = @intAttachOn)
+      AND (@bitItemLine IS NULL OR t.[bitItemLine] = @bitItemLine)
+      AND (@bitPosted IS NULL OR t.[bitPosted] = @bitPosted)
+    ORDER BY t.[lngDocumentID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_Delete]
+    @intSegmentSetupId int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblGLSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_Save]
+    @intSegmentSetupId int = NULL,
+    @intSegmentId int = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitIsPrimary bit = NULL,
+    @intAccType int = NULL,
+    @intAccClass int = NULL,
+    @intGroupCode int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @intSegmentSetupId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblGLSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId)
+    BEGIN
+        UPDATE [dbo].[tblGLSegmentSetup] SET
+            [intSegmentId] = ISNULL(@intSegmentId, [intSegmentId]),
+            [strCode] = ISNULL(@strCode, [strCode]),
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [bitIsPrimary] = ISNULL(@bitIsPrimary, [bitIsPrimary]),
+            [intAccType] = ISNULL(@intAccType, [intAccType]),
+            [intAccClass] = ISNULL(@intAccClass, [intAccClass]),
+            [intGroupCode] = ISNULL(@intGroupCode, [intGroupCode])
+        WHERE [intSegmentSetupId] = @intSegmentSetupId;
+        SELECT @intSegmentSetupId;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblGLSegmentSetup] ([intSegmentId], [strCode], [strDescription], [bitIsPrimary], [intAccType], [intAccClass], [intGroupCode])
+        VALUES (@intSegmentId, @strCode, @strDescription, ISNULL(@bitIsPrimary, 0), @intAccType, @intAccClass, @intGroupCode);
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_Search]
+    @intSegmentSetupId int = NULL,
+    @intSegmentId int = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @bitIsPrimary bit = NULL,
+    @intAccType int = NULL,
+    @intAccClass int = NULL,
+    @intGroupCode int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intSegmentSetupId], t.[intSegmentId], t.[strCode], t.[strDescription], t.[bitIsPrimary], t.[intAccType], t.[intAccClass], t.[intGroupCode]
+    FROM [dbo].[tblGLSegmentSetup] t
+    WHERE (@intSegmentSetupId IS NULL OR t.[intSegmentSetupId] = @intSegmentSetupId)
+      AND (@intSegmentId IS NULL OR t.[intSegmentId] = @intSegmentId)
+      AND (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@bitIsPrimary IS NULL OR t.[bitIsPrimary] = @bitIsPrimary)
+      AND (@intAccType IS NULL OR t.[intAccType] = @intAccType)
+      AND (@intAccClass IS NULL OR t.[intAccClass] = @intAccClass)
+      AND (@intGroupCode IS NULL OR t.[intGroupCode] = @intGroupCode)
+    ORDER BY t.[intSegmentSetupId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_Select]
+    @intSegmentSetupId int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intSegmentSetupId], t.[intSegmentId], t.[strCode], t.[strDescription], t.[bitIsPrimary], t.[intAccType], t.[intAccClass], t.[intGroupCode]
+    FROM [dbo].[tblGLSegmentSetup] t
+    WHERE t.[intSegmentSetupId] = @intSegmentSetupId
+    ORDER BY t.[intSegmentSetupId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intSegmentSetupId], t.[intSegmentId], t.[strCode], t.[strDescription], t.[bitIsPrimary], t.[intAccType], t.[intAccClass], t.[intGroupCode]
+    FROM [dbo].[tblGLSegmentSetup] t
+    ORDER BY t.[intSegmentSetupId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentFormatSetup_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strGLAccountSegment], t.[strSeg1Name], t.[intSeg1Format], t.[intSeg1Length], t.[strSeg2Name], t.[intSeg2Format], t.[intSeg2Length], t.[strSeg3Name], t.[intSeg3Format], t.[intSeg3Length], t.[strSeg4Name], t.[intSeg4Format], t.[intSeg4Length], t.[strSeg5Name], t.[intSeg5Format], t.[intSeg5Length], t.[strSeg6Name], t.[intSeg6Format], t.[intSeg6Length], t.[strSeg7Name], t.[intSeg7Format], t.[intSeg7Length], t.[strSeg8Name], t.[intSeg8Format], t.[intSeg8Length], t.[strSeg9Name], t.[intSeg9Format], t.[intSeg9Length], t.[strSeg10Name], t.[intSeg10Format], t.[intSeg10Length], t.[bitIsUsed]
+    FROM [dbo].[tblGLSegmentFormatSetup] t
+    ORDER BY t.[strGLAccountSegment];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentFormatSetup_Save]
+    @strGLAccountSegment nvarchar(100) = NULL,
+    @strSeg1Name nvarchar(255) = NULL,
+    @intSeg1Format int = NULL,
+    @intSeg1Length int = NULL,
+    @strSeg2Name nvarchar(255) = NULL,
+    @intSeg2Format int = NULL,
+    @intSeg2Length int = NULL,
+    @strSeg3Name nvarchar(255) = NULL,
+    @intSeg3Format int = NULL,
+    @intSeg3Length int = NULL,
+    @strSeg4Name nvarchar(255) = NULL,
+    @intSeg4Format int = NULL,
+    @intSeg4Length int = NULL,
+    @strSeg5Name nvarchar(255) = NULL,
+    @intSeg5Format int = NULL,
+    @intSeg5Length int = NULL,
+    @strSeg6Name nvarchar(255) = NULL,
+    @intSeg6Format int = NULL,
+    @intSeg6Length int = NULL,
+    @strSeg7Name nvarchar(255) = NULL,
+    @intSeg7Format int = NULL,
+    @intSeg7Length int = NULL,
+    @strSeg8Name nvarchar(255) = NULL,
+    @intSeg8Format int = NULL,
+    @intSeg8Length int = NULL,
+    @strSeg9Name nvarchar(255) = NULL,
+    @intSeg9Format int = NULL,
+    @intSeg9Length int = NULL,
+    @strSeg10Name nvarchar(255) = NULL,
+    @intSeg10Format int = NULL,
+    @intSeg10Length int = NULL,
+    @bitIsUsed bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblGLSegmentFormatSetup] WHERE [strGLAccountSegment] = @strGLAccountSegment)
+        UPDATE [dbo].[tblGLSegmentFormatSetup] SET
+            [strSeg1Name] = ISNULL(@strSeg1Name, [strSeg1Name]),
+            [intSeg1Format] = ISNULL(@intSeg1Format, [intSeg1Format]),
+            [intSeg1Length] = ISNULL(@intSeg1Length, [intSeg1Length]),
+            [strSeg2Name] = ISNULL(@strSeg2Name, [strSeg2Name]),
+            [intSeg2Format] = ISNULL(@intSeg2Format, [intSeg2Format]),
+            [intSeg2Length] = ISNULL(@intSeg2Length, [intSeg2Length]),
+            [strSeg3Name] = ISNULL(@strSeg3Name, [strSeg3Name]),
+            [intSeg3Format] = ISNULL(@intSeg3Format, [intSeg3Format]),
+            [intSeg3Length] = ISNULL(@intSeg3Length, [intSeg3Length]),
+            [strSeg4Name] = ISNULL(@strSeg4Name, [strSeg4Name]),
+            [intSeg4Format] = ISNULL(@intSeg4Format, [intSeg4Format]),
+            [intSeg4Length] = ISNULL(@intSeg4Length, [intSeg4Length]),
+            [strSeg5Name] = ISNULL(@strSeg5Name, [strSeg5Name]),
+            [intSeg5Format] = ISNULL(@intSeg5Format, [intSeg5Format]),
+            [intSeg5Length] = ISNULL(@intSeg5Length, [intSeg5Length]),
+            [strSeg6Name] = ISNULL(@strSeg6Name, [strSeg6Name]),
+            [intSeg6Format] = ISNULL(@intSeg6Format, [intSeg6Format]),
+            [intSeg6Length] = ISNULL(@intSeg6Length, [intSeg6Length]),
+            [strSeg7Name] = ISNULL(@strSeg7Name, [strSeg7Name]),
+            [intSeg7Format] = ISNULL(@intSeg7Format, [intSeg7Format]),
+            [intSeg7Length] = ISNULL(@intSeg7Length, [intSeg7Length]),
+            [strSeg8Name] = ISNULL(@strSeg8Name, [strSeg8Name]),
+            [intSeg8Format] = ISNULL(@intSeg8Format, [intSeg8Format]),
+            [intSeg8Length] = ISNULL(@intSeg8Length, [intSeg8Length]),
+            [strSeg9Name] = ISNULL(@strSeg9Name, [strSeg9Name]),
+            [intSeg9Format] = ISNULL(@intSeg9Format, [intSeg9Format]),
+            [intSeg9Length] = ISNULL(@intSeg9Length, [intSeg9Length]),
+            [strSeg10Name] = ISNULL(@strSeg10Name, [strSeg10Name]),
+            [intSeg10Format] = ISNULL(@intSeg10Format, [intSeg10Format]),
+            [intSeg10Length] = ISNULL(@intSeg10Length, [intSeg10Length]),
+            [bitIsUsed] = ISNULL(@bitIsUsed, [bitIsUsed])
+        WHERE [strGLAccountSegment] = @strGLAccountSegment;
+    ELSE
+        INSERT INTO [dbo].[tblGLSegmentFormatSetup] ([strGLAccountSegment], [strSeg1Name], [intSeg1Format], [intSeg1Length], [strSeg2Name], [intSeg2Format], [intSeg2Length], [strSeg3Name], [intSeg3Format], [intSeg3Length], [strSeg4Name], [intSeg4Format], [intSeg4Length], [strSeg5Name], [intSeg5Format], [intSeg5Length], [strSeg6Name], [intSeg6Format], [intSeg6Length], [strSeg7Name], [intSeg7Format], [intSeg7Length], [strSeg8Name], [intSeg8Format], [intSeg8Length], [strSeg9Name], [intSeg9Format], [intSeg9Length], [strSeg10Name], [intSeg10Format], [intSeg10Length], [bitIsUsed])
+        VALUES (@strGLAccountSegment, @strSeg1Name, @intSeg1Format, @intSeg1Length, @strSeg2Name, @intSeg2Format, @intSeg2Length, @strSeg3Name, @intSeg3Format, @intSeg3Length, @strSeg4Name, @intSeg4Format, @intSeg4Length, @strSeg5Name, @intSeg5Format, @intSeg5Length, @strSeg6Name, @intSeg6Format, @intSeg6Length, @strSeg7Name, @intSeg7Format, @intSeg7Length, @strSeg8Name, @intSeg8Format, @intSeg8Length, @strSeg9Name, @intSeg9Format, @intSeg9Length, @strSeg10Name, @intSeg10Format, @intSeg10Length, ISNULL(@bitIsUsed, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prItemSegmentSetup_Search]
+    @intSegmentSetupId int = NULL,
+    @intSegmentId int = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @strInvNumConv nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[intSegmentSetupId], t.[intSegmentId], t.[strCode], t.[strDescription], t.[strInvNumConv], t.[strOldInvNumConv]
+    FROM [dbo].[tblItemSegmentSetup] t
+    WHERE (@intSegmentSetupId IS NULL OR t.[intSegmentSetupId] = @intSegmentSetupId)
+      AND (@intSegmentId IS NULL OR t.[intSegmentId] = @intSegmentId)
+      AND (@strCode IS NULL OR t.[strCode] = @strCode)
+      AND (@strDescription IS NULL OR t.[strDescription] = @strDescription)
+      AND (@strInvNumConv IS NULL OR t.[strInvNumConv] = @strInvNumConv)
+    ORDER BY t.[intSegmentSetupId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prItemSegmentSetup_Save]
+    @intSegmentSetupId int = NULL,
+    @intSegmentId int = NULL,
+    @strCode nvarchar(100) = NULL,
+    @strDescription nvarchar(255) = NULL,
+    @strInvNumConv nvarchar(100) = NULL,
+    @strOldInvNumConv nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @intSegmentSetupId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblItemSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId)
+    BEGIN
+        UPDATE [dbo].[tblItemSegmentSetup] SET
+            [intSegmentId] = ISNULL(@intSegmentId, [intSegmentId]),
+            [strCode] = ISNULL(@strCode, [strCode]),
+            [strDescription] = ISNULL(@strDescription, [strDescription]),
+            [strInvNumConv] = ISNULL(@strInvNumConv, [strInvNumConv]),
+            [strOldInvNumConv] = ISNULL(@strOldInvNumConv, [strOldInvNumConv])
+        WHERE [intSegmentSetupId] = @intSegmentSetupId;
+        SELECT @intSegmentSetupId;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblItemSegmentSetup] ([intSegmentId], [strCode], [strDescription], [strInvNumConv], [strOldInvNumConv])
+        VALUES (@intSegmentId, @strCode, @strDescription, @strInvNumConv, @strOldInvNumConv);
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prItemSegmentSetup_Delete]
+    @intSegmentSetupId int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblItemSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prItemSegmentFormatSetup_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strInvNumConv], t.[strDesc], t.[intType], t.[bitAllowHyphens], t.[bitSeg1Enabled], t.[bitSeg1Checked], t.[strSeg1Name], t.[intSeg1Attribute], t.[intSeg1Places], t.[bitSeg2Enabled], t.[bitSeg2Checked], t.[strSeg2Name], t.[intSeg2Attribute], t.[intSeg2Places], t.[bitSeg3Enabled], t.[bitSeg3Checked], t.[strSeg3Name], t.[intSeg3Attribute], t.[intSeg3Places], t.[bitSeg4Enabled], t.[bitSeg4Checked], t.[strSeg4Name], t.[intSeg4Attribute], t.[intSeg4Places], t.[bitInactive], t.[bitDefault], t.[intNumberType], t.[strOldInvNumConv], t.[intSeg4Type], t.[strSeg4StartAt], t.[intSeg1Type], t.[strSeg1StartAt], t.[intSeg2Type], t.[strSeg2StartAt], t.[intSeg3Type], t.[strSeg3StartAt]
+    FROM [dbo].[tblItemSegmentFormatSetup] t
+    ORDER BY t.[strInvNumConv];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prItemSegmentFormatSetup_Select]
+    @SQstrInvNumConv nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strInvNumConv], t.[strDesc], t.[intType], t.[bitAllowHyphens], t.[bitSeg1Enabled], t.[bitSeg1Checked], t.[strSeg1Name], t.[intSeg1Attribute], t.[intSeg1Places], t.[bitSeg2Enabled], t.[bitSeg2Checked], t.[strSeg2Name], t.[intSeg2Attribute], t.[intSeg2Places], t.[bitSeg3Enabled], t.[bitSeg3Checked], t.[strSeg3Name], t.[intSeg3Attribute], t.[intSeg3Places], t.[bitSeg4Enabled], t.[bitSeg4Checked], t.[strSeg4Name], t.[intSeg4Attribute], t.[intSeg4Places], t.[bitInactive], t.[bitDefault], t.[intNumberType], t.[strOldInvNumConv], t.[intSeg4Type], t.[strSeg4StartAt], t.[intSeg1Type], t.[strSeg1StartAt], t.[intSeg2Type], t.[strSeg2StartAt], t.[intSeg3Type], t.[strSeg3StartAt]
+    FROM [dbo].[tblItemSegmentFormatSetup] t
+    WHERE t.[strInvNumConv] = @SQstrInvNumConv
+    ORDER BY t.[strInvNumConv];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prItemSegmentFormatSetup_Save]
+    @strInvNumConv nvarchar(100) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intType int = NULL,
+    @bitAllowHyphens bit = NULL,
+    @bitSeg1Enabled bit = NULL,
+    @bitSeg1Checked bit = NULL,
+    @strSeg1Name nvarchar(255) = NULL,
+    @intSeg1Attribute int = NULL,
+    @intSeg1Places int = NULL,
+    @bitSeg2Enabled bit = NULL,
+    @bitSeg2Checked bit = NULL,
+    @strSeg2Name nvarchar(255) = NULL,
+    @intSeg2Attribute int = NULL,
+    @intSeg2Places int = NULL,
+    @bitSeg3Enabled bit = NULL,
+    @bitSeg3Checked bit = NULL,
+    @strSeg3Name nvarchar(255) = NULL,
+    @intSeg3Attribute int = NULL,
+    @intSeg3Places int = NULL,
+    @bitSeg4Enabled bit = NULL,
+    @bitSeg4Checked bit = NULL,
+    @strSeg4Name nvarchar(255) = NULL,
+    @intSeg4Attribute int = NULL,
+    @intSeg4Places int = NULL,
+    @bitInactive bit = NULL,
+    @bitDefault bit = NULL,
+    @intNumberType int = NULL,
+    @strOldInvNumConv nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblItemSegmentFormatSetup] WHERE [strInvNumConv] = @strInvNumConv)
+        UPDATE [dbo].[tblItemSegmentFormatSetup] SET
+            [strDesc] = ISNULL(@strDesc, [strDesc]),
+            [intType] = ISNULL(@intType, [intType]),
+            [bitAllowHyphens] = ISNULL(@bitAllowHyphens, [bitAllowHyphens]),
+            [bitSeg1Enabled] = ISNULL(@bitSeg1Enabled, [bitSeg1Enabled]),
+            [bitSeg1Checked] = ISNULL(@bitSeg1Checked, [bitSeg1Checked]),
+            [strSeg1Name] = ISNULL(@strSeg1Name, [strSeg1Name]),
+            [intSeg1Attribute] = ISNULL(@intSeg1Attribute, [intSeg1Attribute]),
+            [intSeg1Places] = ISNULL(@intSeg1Places, [intSeg1Places]),
+            [bitSeg2Enabled] = ISNULL(@bitSeg2Enabled, [bitSeg2Enabled]),
+            [bitSeg2Checked] = ISNULL(@bitSeg2Checked, [bitSeg2Checked]),
+            [strSeg2Name] = ISNULL(@strSeg2Name, [strSeg2Name]),
+            [intSeg2Attribute] = ISNULL(@intSeg2Attribute, [intSeg2Attribute]),
+            [intSeg2Places] = ISNULL(@intSeg2Places, [intSeg2Places]),
+            [bitSeg3Enabled] = ISNULL(@bitSeg3Enabled, [bitSeg3Enabled]),
+            [bitSeg3Checked] = ISNULL(@bitSeg3Checked, [bitSeg3Checked]),
+            [strSeg3Name] = ISNULL(@strSeg3Name, [strSeg3Name]),
+            [intSeg3Attribute] = ISNULL(@intSeg3Attribute, [intSeg3Attribute]),
+            [intSeg3Places] = ISNULL(@intSeg3Places, [intSeg3Places]),
+            [bitSeg4Enabled] = ISNULL(@bitSeg4Enabled, [bitSeg4Enabled]),
+            [bitSeg4Checked] = ISNULL(@bitSeg4Checked, [bitSeg4Checked]),
+            [strSeg4Name] = ISNULL(@strSeg4Name, [strSeg4Name]),
+            [intSeg4Attribute] = ISNULL(@intSeg4Attribute, [intSeg4Attribute]),
+            [intSeg4Places] = ISNULL(@intSeg4Places, [intSeg4Places]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive]),
+            [bitDefault] = ISNULL(@bitDefault, [bitDefault]),
+            [intNumberType] = ISNULL(@intNumberType, [intNumberType]),
+            [strOldInvNumConv] = ISNULL(@strOldInvNumConv, [strOldInvNumConv])
+        WHERE [strInvNumConv] = @strInvNumConv;
+    ELSE
+        INSERT INTO [dbo].[tblItemSegmentFormatSetup] ([strInvNumConv], [strDesc], [intType], [bitAllowHyphens], [bitSeg1Enabled], [bitSeg1Checked], [strSeg1Name], [intSeg1Attribute], [intSeg1Places], [bitSeg2Enabled], [bitSeg2Checked], [strSeg2Name], [intSeg2Attribute], [intSeg2Places], [bitSeg3Enabled], [bitSeg3Checked], [strSeg3Name], [intSeg3Attribute], [intSeg3Places], [bitSeg4Enabled], [bitSeg4Checked], [strSeg4Name], [intSeg4Attribute], [intSeg4Places], [bitInactive], [bitDefault], [intNumberType], [strOldInvNumConv])
+        VALUES (@strInvNumConv, @strDesc, @intType, ISNULL(@bitAllowHyphens, 0), ISNULL(@bitSeg1Enabled, 0), ISNULL(@bitSeg1Checked, 0), @strSeg1Name, @intSeg1Attribute, @intSeg1Places, ISNULL(@bitSeg2Enabled, 0), ISNULL(@bitSeg2Checked, 0), @strSeg2Name, @intSeg2Attribute, @intSeg2Places, ISNULL(@bitSeg3Enabled, 0), ISNULL(@bitSeg3Checked, 0), @strSeg3Name, @intSeg3Attribute, @intSeg3Places, ISNULL(@bitSeg4Enabled, 0), ISNULL(@bitSeg4Checked, 0), @strSeg4Name, @intSeg4Attribute, @intSeg4Places, ISNULL(@bitInactive, 0), ISNULL(@bitDefault, 0), @intNumberType, @strOldInvNumConv);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorRecon_Save]
+    @lngVenReconId bigint = NULL,
+    @strVendorNo nvarchar(100) = NULL,
+    @dteReconDate datetime = NULL,
+    @decLedgerBalance decimal(19,4) = NULL,
+    @decStatementBalance decimal(19,4) = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @strComment nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngVenReconId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblVendorRecon] WHERE [lngVenReconId] = @lngVenReconId)
+    BEGIN
+        UPDATE [dbo].[tblVendorRecon] SET
+            [strVendorNo] = ISNULL(@strVendorNo, [strVendorNo]),
+            [dteReconDate] = ISNULL(@dteReconDate, [dteReconDate]),
+            [decLedgerBalance] = ISNULL(@decLedgerBalance, [decLedgerBalance]),
+            [decStatementBalance] = ISNULL(@decStatementBalance, [decStatementBalance]),
+            [strUserName] = ISNULL(@strUserName, [strUserName]),
+            [strComment] = ISNULL(@strComment, [strComment])
+        WHERE [lngVenReconId] = @lngVenReconId;
+        SELECT @lngVenReconId;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblVendorRecon] ([strVendorNo], [dteReconDate], [decLedgerBalance], [decStatementBalance], [strUserName], [strComment])
+        VALUES (@strVendorNo, @dteReconDate, ISNULL(@decLedgerBalance, 0), ISNULL(@decStatementBalance, 0), @strUserName, @strComment);
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorRecon_Select]
+    @strVendorNo nvarchar(100) = NULL,
+    @dteReconDate datetime = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngVenReconId], t.[strVendorNo], t.[dteReconDate], t.[decLedgerBalance], t.[decStatementBalance], t.[strUserName], t.[strComment]
+    FROM [dbo].[tblVendorRecon] t
+    WHERE (@strVendorNo IS NULL OR t.[strVendorNo] = @strVendorNo) AND (@dteReconDate IS NULL OR t.[dteReconDate] = @dteReconDate)
+    ORDER BY t.[lngVenReconId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorRecon_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngVenReconId], t.[strVendorNo], t.[dteReconDate], t.[decLedgerBalance], t.[decStatementBalance], t.[strUserName], t.[strComment]
+    FROM [dbo].[tblVendorRecon] t
+    ORDER BY t.[lngVenReconId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconRE_Save]
+    @strREName nvarchar(255) = NULL,
+    @strVendorNo nvarchar(100) = NULL,
+    @dteReconDate datetime = NULL,
+    @decLedgerBalance decimal(19,4) = NULL,
+    @decStatementBalance decimal(19,4) = NULL,
+    @strComment nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblVendorReconRE] WHERE [strREName] = @strREName)
+        UPDATE [dbo].[tblVendorReconRE] SET
+            [strVendorNo] = ISNULL(@strVendorNo, [strVendorNo]),
+            [dteReconDate] = ISNULL(@dteReconDate, [dteReconDate]),
+            [decLedgerBalance] = ISNULL(@decLedgerBalance, [decLedgerBalance]),
+            [decStatementBalance] = ISNULL(@decStatementBalance, [decStatementBalance]),
+            [strComment] = ISNULL(@strComment, [strComment])
+        WHERE [strREName] = @strREName;
+    ELSE
+        INSERT INTO [dbo].[tblVendorReconRE] ([strREName], [strVendorNo], [dteReconDate], [decLedgerBalance], [decStatementBalance], [strComment])
+        VALUES (@strREName, @strVendorNo, @dteReconDate, ISNULL(@decLedgerBalance, 0), ISNULL(@decStatementBalance, 0), @strComment);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconRE_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strREName], t.[strVendorNo], t.[dteReconDate], t.[decLedgerBalance], t.[decStatementBalance], t.[strComment], t.[dteLastProcDate]
+    FROM [dbo].[tblVendorReconRE] t
+    ORDER BY t.[strREName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconRE_Select]
+    @strREName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strREName], t.[strVendorNo], t.[dteReconDate], t.[decLedgerBalance], t.[decStatementBalance], t.[strComment], t.[dteLastProcDate]
+    FROM [dbo].[tblVendorReconRE] t
+    WHERE t.[strREName] = @strREName
+    ORDER BY t.[strREName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconRE_Delete]
+    @strREName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblVendorReconRE] WHERE [strREName] = @strREName;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconReasons_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngId], t.[strName], t.[bitInactive]
+    FROM [dbo].[tblVendorReconReasons] t
+    ORDER BY t.[lngId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconReasons_Save]
+    @lngId bigint = NULL,
+    @strName nvarchar(255) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @lngId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblVendorReconReasons] WHERE [lngId] = @lngId)
+    BEGIN
+        UPDATE [dbo].[tblVendorReconReasons] SET
+            [strName] = ISNULL(@strName, [strName]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive])
+        WHERE [lngId] = @lngId;
+        SELECT @lngId;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblVendorReconReasons] ([strName], [bitInactive])
+        VALUES (@strName, ISNULL(@bitInactive, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorReconReasons_Delete]
+    @lngID bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblVendorReconReasons] WHERE [lngId] = @lngId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAcctBudgets_Save]
+    @intGLNumber nvarchar(50) = NULL,
+    @decPeriod1 decimal(19,4) = NULL,
+    @decPeriod2 decimal(19,4) = NULL,
+    @decPeriod3 decimal(19,4) = NULL,
+    @decPeriod4 decimal(19,4) = NULL,
+    @decPeriod5 decimal(19,4) = NULL,
+    @decPeriod6 decimal(19,4) = NULL,
+    @decPeriod7 decimal(19,4) = NULL,
+    @decPeriod8 decimal(19,4) = NULL,
+    @decPeriod9 decimal(19,4) = NULL,
+    @decPeriod10 decimal(19,4) = NULL,
+    @decPeriod11 decimal(19,4) = NULL,
+    @decPeriod12 decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAcctBudgets] WHERE [intGLNumber] = @intGLNumber)
+        UPDATE [dbo].[tblAcctBudgets] SET
+            [decPeriod1] = ISNULL(@decPeriod1, [decPeriod1]),
+            [decPeriod2] = ISNULL(@decPeriod2, [decPeriod2]),
+            [decPeriod3] = ISNULL(@decPeriod3, [decPeriod3]),
+            [decPeriod4] = ISNULL(@decPeriod4, [decPeriod4]),
+            [decPeriod5] = ISNULL(@decPeriod5, [decPeriod5]),
+            [decPeriod6] = ISNULL(@decPeriod6, [decPeriod6]),
+            [decPeriod7] = ISNULL(@decPeriod7, [decPeriod7]),
+            [decPeriod8] = ISNULL(@decPeriod8, [decPeriod8]),
+            [decPeriod9] = ISNULL(@decPeriod9, [decPeriod9]),
+            [decPeriod10] = ISNULL(@decPeriod10, [decPeriod10]),
+            [decPeriod11] = ISNULL(@decPeriod11, [decPeriod11]),
+            [decPeriod12] = ISNULL(@decPeriod12, [decPeriod12])
+        WHERE [intGLNumber] = @intGLNumber;
+    ELSE
+        INSERT INTO [dbo].[tblAcctBudgets] ([intGLNumber], [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12])
+        VALUES (@intGLNumber, ISNULL(@decPeriod1, 0), ISNULL(@decPeriod2, 0), ISNULL(@decPeriod3, 0), ISNULL(@decPeriod4, 0), ISNULL(@decPeriod5, 0), ISNULL(@decPeriod6, 0), ISNULL(@decPeriod7, 0), ISNULL(@decPeriod8, 0), ISNULL(@decPeriod9, 0), ISNULL(@decPeriod10, 0), ISNULL(@decPeriod11, 0), ISNULL(@decPeriod12, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prBankRecAccts_Save]
+    @intGLNumber nvarchar(50) = NULL,
+    @intInterestRev nvarchar(100) = NULL,
+    @intInterestExp nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblBankRecAccts] WHERE [intGLNumber] = @intGLNumber)
+        UPDATE [dbo].[tblBankRecAccts] SET
+            [intInterestRev] = ISNULL(@intInterestRev, [intInterestRev]),
+            [intInterestExp] = ISNULL(@intInterestExp, [intInterestExp])
+        WHERE [intGLNumber] = @intGLNumber;
+    ELSE
+        INSERT INTO [dbo].[tblBankRecAccts] ([intGLNumber], [intInterestRev], [intInterestExp])
+        VALUES (@intGLNumber, @intInterestRev, @intInterestExp);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillTypes_Save]
+    @strContBillType nvarchar(100) = NULL,
+    @strContBillTypeDesc nvarchar(255) = NULL,
+    @bitInactive bit = NULL,
+    @intChargeonFreq int = NULL,
+    @intChargeonFreqType int = NULL,
+    @intChargeonDay int = NULL,
+    @bitChargeImmediate bit = NULL,
+    @bitLimitOccourance bit = NULL,
+    @intLimitOccouranceTimes int = NULL,
+    @dteSystemDate datetime = NULL,
+    @dteActivateFrom datetime = NULL,
+    @dteTerminateOn datetime = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblContractBillTypes] WHERE [strContBillType] = @strContBillType)
+        UPDATE [dbo].[tblContractBillTypes] SET
+            [strContBillTypeDesc] = ISNULL(@strContBillTypeDesc, [strContBillTypeDesc]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive]),
+            [intChargeonFreq] = ISNULL(@intChargeonFreq, [intChargeonFreq]),
+            [intChargeonFreqType] = ISNULL(@intChargeonFreqType, [intChargeonFreqType]),
+            [intChargeonDay] = ISNULL(@intChargeonDay, [intChargeonDay]),
+            [bitChargeImmediate] = ISNULL(@bitChargeImmediate, [bitChargeImmediate]),
+            [bitLimitOccourance] = ISNULL(@bitLimitOccourance, [bitLimitOccourance]),
+            [intLimitOccouranceTimes] = ISNULL(@intLimitOccouranceTimes, [intLimitOccouranceTimes]),
+            [dteSystemDate] = ISNULL(@dteSystemDate, [dteSystemDate]),
+            [dteActivateFrom] = ISNULL(@dteActivateFrom, [dteActivateFrom]),
+            [dteTerminateOn] = ISNULL(@dteTerminateOn, [dteTerminateOn])
+        WHERE [strContBillType] = @strContBillType;
+    ELSE
+        INSERT INTO [dbo].[tblContractBillTypes] ([strContBillType], [strContBillTypeDesc], [bitInactive], [intChargeonFreq], [intChargeonFreqType], [intChargeonDay], [bitChargeImmediate], [bitLimitOccourance], [intLimitOccouranceTimes], [dteSystemDate], [dteActivateFrom], [dteTerminateOn])
+        VALUES (@strContBillType, @strContBillTypeDesc, ISNULL(@bitInactive, 0), @intChargeonFreq, @intChargeonFreqType, @intChargeonDay, ISNULL(@bitChargeImmediate, 0), ISNULL(@bitLimitOccourance, 0), @intLimitOccouranceTimes, @dteSystemDate, @dteActivateFrom, @dteTerminateOn);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillTypes_Select]
+    @strContBillType nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strContBillType], t.[strContBillTypeDesc], t.[bitInactive], t.[intChargeonFreq], t.[intChargeonFreqType], t.[intChargeonDay], t.[bitChargeImmediate], t.[bitLimitOccourance], t.[intLimitOccouranceTimes], t.[dteSystemDate], t.[dteActivateFrom], t.[dteTerminateOn]
+    FROM [dbo].[tblContractBillTypes] t
+    WHERE t.[strContBillType] = @strContBillType
+    ORDER BY t.[strContBillType];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillTypes_Delete]
+    @strContBillType nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblContractBillTypes] WHERE [strContBillType] = @strContBillType;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvLocationBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrLocationName nvarchar(255) = NULL,
+    @SQstrBinCode nvarchar(100) = NULL,
+    @SQstrDescription nvarchar(255) = NULL,
+    @SQdecCapacity decimal(19,4) = NULL,
+    @SQstrCapacityUnit nvarchar(100) = NULL,
+    @SQbitPickingBin bit = NULL,
+    @SQbitReceivingBin bit = NULL,
+    @SQbitProductionBin bit = NULL,
+    @SQbitStockingBin bit = NULL,
+    @SQbitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @SQlngId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblInvLocationBin] WHERE [lngId] = @SQlngId)
+    BEGIN
+        UPDATE [dbo].[tblInvLocationBin] SET
+            [strLocationName] = ISNULL(@SQstrLocationName, [strLocationName]),
+            [strBinCode] = ISNULL(@SQstrBinCode, [strBinCode]),
+            [strDescription] = ISNULL(@SQstrDescription, [strDescription]),
+            [decCapacity] = ISNULL(@SQdecCapacity, [decCapacity]),
+            [strCapacityUnit] = ISNULL(@SQstrCapacityUnit, [strCapacityUnit]),
+            [bitPickingBin] = ISNULL(@SQbitPickingBin, [bitPickingBin]),
+            [bitReceivingBin] = ISNULL(@SQbitReceivingBin, [bitReceivingBin]),
+            [bitProductionBin] = ISNULL(@SQbitProductionBin, [bitProductionBin]),
+            [bitStockingBin] = ISNULL(@SQbitStockingBin, [bitStockingBin]),
+            [bitInactive] = ISNULL(@SQbitInactive, [bitInactive])
+        WHERE [lngId] = @SQlngId;
+        SELECT @SQlngId;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblInvLocationBin] ([strLocationName], [strBinCode], [strDescription], [decCapacity], [strCapacityUnit], [bitPickingBin], [bitReceivingBin], [bitProductionBin], [bitStockingBin], [bitInactive])
+        VALUES (@SQstrLocationName, @SQstrBinCode, @SQstrDescription, ISNULL(@SQdecCapacity, 0), @SQstrCapacityUnit, ISNULL(@SQbitPickingBin, 0), ISNULL(@SQbitReceivingBin, 0), ISNULL(@SQbitProductionBin, 0), ISNULL(@SQbitStockingBin, 0), ISNULL(@SQbitInactive, 0));
+        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvLocationBin_Search]
+    @SQstrLocationName nvarchar(255) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngId], t.[strLocationName], t.[strBinCode], t.[strDescription], t.[decCapacity], t.[strCapacityUnit], t.[bitPickingBin], t.[bitReceivingBin], t.[bitProductionBin], t.[bitStockingBin], t.[bitInactive], t.[strLocName]
+    FROM [dbo].[tblInvLocationBin] t
+    WHERE (@SQstrLocationName IS NULL OR t.[strLocationName] = @SQstrLocationName)
+    ORDER BY t.[lngId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvLocationBin_Delete]
+    @SQstrBinCode nvarchar(100) = NULL,
+    @SQstrLocationName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblInvLocationBin] WHERE [strBinCode] = @SQstrBinCode AND [strLocationName] = @SQstrLocationName;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvBinExt_Save]
+    @SQstrPartNumber nvarchar(100) = NULL,
+    @SQstrLocationName nvarchar(255) = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecAvail decimal(19,4) = NULL,
+    @SQdecAlloc decimal(19,4) = NULL,
+    @SQdecOnHand decimal(19,4) = NULL,
+    @SQdecMaximumQty decimal(19,4) = NULL,
+    @SQbitAllowed bit = NULL,
+    @SQbitDefault bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblInvBinExt] WHERE [strPartNumber] = @SQstrPartNumber AND [strLocationName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId)
+        UPDATE [dbo].[tblInvBinExt] SET
+            [decAvail] = ISNULL(@SQdecAvail, [decAvail]),
+            [decAlloc] = ISNULL(@SQdecAlloc, [decAlloc]),
+            [decOnHand] = ISNULL(@SQdecOnHand, [decOnHand]),
+            [decMaximumQty] = ISNULL(@SQdecMaximumQty, [decMaximumQty]),
+            [bitAllowed] = ISNULL(@SQbitAllowed, [bitAllowed]),
+            [bitDefault] = ISNULL(@SQbitDefault, [bitDefault])
+        WHERE [strPartNumber] = @SQstrPartNumber AND [strLocationName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId;
+    ELSE
+        INSERT INTO [dbo].[tblInvBinExt] ([strPartNumber], [strLocationName], [lngBinId], [decAvail], [decAlloc], [decOnHand], [decMaximumQty], [bitAllowed], [bitDefault])
+        VALUES (@SQstrPartNumber, @SQstrLocationName, @SQlngBinId, ISNULL(@SQdecAvail, 0), ISNULL(@SQdecAlloc, 0), ISNULL(@SQdecOnHand, 0), ISNULL(@SQdecMaximumQty, 0), ISNULL(@SQbitAllowed, 0), ISNULL(@SQbitDefault, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvBinExt_Delete]
+    @SQstrPartNumber nvarchar(100) = NULL,
+    @SQstrLocationName nvarchar(255) = NULL,
+    @SQlngBinId bigint = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblInvBinExt] WHERE [strPartNumber] = @SQstrPartNumber AND [strLocationName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCompany_Select]
+    @strName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strCountry], t.[strPhone1], t.[strPhone2], t.[strFax], t.[strEmail], t.[strCK], t.[strVAT], t.[strCountryCode], t.[strCoSerial], t.[strCloudUsername], t.[strCloudPassword], t.[dteLYStarted], t.[dteLYEnded], t.[dteYearStarts], t.[dteYearEnds], t.[dteEarliestTran], t.[dtePeriodClose], t.[imgLogo]
+    FROM [dbo].[tblCompany] t
+    WHERE t.[strName] = @strName
+    ORDER BY t.[strName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCompanyOptions_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(t.[bitAPDefDept] AS int) AS [bitAPDefDept], CAST(t.[bitARDefDept] AS int) AS [bitARDefDept], CAST(t.[bitAutoApplyCreditNotes] AS int) AS [bitAutoApplyCreditNotes], t.[intAirProvider], t.[intAPAuthReq], t.[intAPCreateReturn], t.[intAPOverReceiving], t.[intAPPartDeliveries], t.[intAPRefChk], t.[intAPRefReq], t.[intARAuthReq], t.[intARCreateReturn], t.[intBlockOnOverdueINV], t.[intBlockOnOverdueORD], t.[intCNReasonReq], t.[intDecimalQuantity], t.[intDefUpdateBank], t.[intDepreciationCalculationMethod], CAST(t.[intGLMode] AS int) AS [intGLMode], t.[intGPCalcInvLevel], t.[intGPCalcLPP], t.[intOverCreditLimit], t.[intPayCodeConSeg1CharCount], t.[intPayCodeConSeg2CharCount], t.[intPayCodeConvention], t.[intPayPeriod1], t.[intPayPeriod2], t.[intPayPeriod3], t.[intPDepartmentReq], t.[intPOSAuthReq], t.[intProcessDocs], t.[intProcessDocsP], t.[intRDepartmentReq], t.[intRecCodeConSeg1CharCount], t.[intRecCodeConSeg2CharCount], t.[intRecCodeConvention], t.[intRecPeriod1], t.[intRecPeriod2], t.[intRecPeriod3], t.[intRefChk], t.[intRefReq], t.[intReportTimeout], t.[intReportTimeoutVPN], t.[intReqPay], t.[intReqRec], t.[intSalesPersonReq], t.[intSMTPPort], t.[intSpellMode], t.[strAirAccNo], t.[strAirKey], t.[strAirPassword], t.[strAirURL], t.[strAirUsername], t.[strAutoINV], t.[strAutoPI], t.[strAutoPO], t.[strAutoQU], t.[strAutoRQ], t.[strAutoSMSInv], t.[strAutoSMSQu], t.[strAutoSMSSO], t.[strAutoSO], t.[strEmailFrom], t.[strFHQPricelist], t.[strPayCodeConSeg1CharType], t.[strPayCodeConSeg2CharType], t.[strRecCodeConSeg1CharType], t.[strRecCodeConSeg2CharType], t.[strSMTP], t.[strSMTPPwd], t.[strSMTPUser], t.[bitAddSignature], t.[bitAirAllowDocumentCrediting], t.[bitAPAllowProcessTotal], t.[bitAPAutoPrintInv], t.[bitAPClearDocs], t.[bitAPPmtRequiresApprovals], t.[bitARAllowProcessTotal], t.[bitARAutoPrintInv], t.[bitARClearDocs], t.[bitARCompoundedInt], t.[bitARDefSP], t.[bitARDelAdvSO], t.[bitARIncludeOpenOrdersInCreditLimit], t.[blnARRequestVAT], t.[bitARSalesPersonLevel], t.[bitARShowPricesDAPrint], t.[bitARShowPricesDAProcess], t.[bitARSplitPmtOnCOD], t.[bitAutoInvokeDA], t.[bitAutoInvokeGRV], t.[bitAutoSMSInv], t.[butAutoSMSQu], t.[bitAutoSMSSO], t.[bitBlockDesc], t.[bitBlockDescP], t.[bitBlockOnOverdueORDConvert], t.[bitBlockOrigInvReprint], t.[bitBlockUnit], t.[bitBlockUnitP], t.[bitCentersPOS], t.[bitCreditRequestActive], t.[bitCurrencyHasDecimal], t.[bitDisableAirtime], t.[bitDSAutoPrintInv], t.[bitDSValidateDailySales], t.[bitFHQRequireApproval], t.[bitGRVBlindReceive], t.[bitHighPriority], t.[bitInvAdjustWHTransferCost], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvImgOnCR], t.[bitInvImgOnPI], t.[bitInvImgOnPO], t.[bitInvImgOnPQ], t.[bitInvImgOnSFHQ], t.[bitInvImgOnSI], t.[bitInvImgOnSO], t.[bitInvImgOnSQ], t.[bitInvLotsOverUnder], t.[bitInvPay], t.[bitInvRec], t.[bitInvSessOnly], t.[bitItemNumConvActive], t.[bitJELinked], t.[bitNegInv], t.[bitNegInvMovingAvg], t.[bitNonIntegrated], t.[bitNonIntegratedChanged], t.[bitOverCreditLimitConvert], t.[bitPCAllocPerc], t.[bitPCInvAdj], t.[bitPCJournal], t.[bitPCPurch], t.[bitPCRecPayJnl], t.[bitPCSales], t.[bitPOSEnableCenters], t.[bitPOSEnableUDF], t.[bitPOSEnableUpsell], t.[bitProjAllowPostInactive], t.[bitProjDelAdvice], t.[bitProjFHQuotes], t.[bitProjGRV], t.[bitProjJournal], t.[bitProjPurch], t.[bitProjRecPayJnl], t.[bitProjSales], t.[bitQSUseMarkup], t.[bitReadReceipt], t.[bitSendDirect], t.[bitSendOutlook], t.[bitSessionFuture], t.[bitSMSAuto], t.[bitSMTPAuth], t.[bitSMTPRequireSSL], t.[bitSortInvDesc], t.[bitStockTakeMethod], t.[bitTransFuture], t.[bitUDFinCat], t.[bitUseCredit], t.[bitVendStockCodes], t.[bitWHAutoAssignPT], t.[bitWHAutoPrintInv], t.[bitWithholdingTaxAP], t.[bitWithholdingTaxAR], t.[decARMinValueForVAT], t.[decCreditAmt], t.[decCreditBlockSILimit], t.[decCreditBlockSOLimit], t.[decQSPct], t.[decRecIntRate]
+    FROM [dbo].[tblCoOpts] t
+    ;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInv_Search]
+    @strPartNumber nvarchar(50) = NULL,
+    @strDesc nvarchar(255) = NULL,
+    @intType tinyint = NULL,
+    @strCategory nvarchar(100) = NULL,
+    @intExpAcct nvarchar(100) = NULL,
+    @decCostOnPO decimal(19,4) = NULL,
+    @bitUseLPPOnPO bit = NULL,
+    @intReorderQty int = NULL,
+    @strBuyUnit nvarchar(100) = NULL,
+    @strStockUnit nvarchar(100) = NULL,
+    @decBuyToStock decimal(19,4) = NULL,
+    @bitAllowPriceChg bit = NULL,
+    @dteDateLastSale datetime = NULL,
+    @dteLastPurchase datetime = NULL,
+    @decLastPPUnit decimal(19,4) = NULL,
+    @dteLastUpdated datetime = NULL,
+    @bitUseBOM bit = NULL,
+    @intBOMQty int = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @bitInactive bit = NULL,
+    @decSumAvail decimal(19,4) = NULL,
+    @decSumAlloc decimal(19,4) = NULL,
+    @decSumOnHand decimal(19,4) = NULL,
+    @decSumValue decimal(19,4) = NULL,
+    @decSumOnOrder decimal(19,4) = NULL,
+    @decSumOpenQty decimal(19,4) = NULL,
+    @decSumOpenValue decimal(19,4) = NULL,
+    @decSumValYearStart decimal(19,4) = NULL,
+    @decSumQtyYearStart decimal(19,4) = NULL,
+    @decSumAmtSoldYTD decimal(19,4) = NULL,
+    @decSumAmtSoldLY decimal(19,4) = NULL,
+    @decSumQtySoldYTD decimal(19,4) = NULL,
+    @decSumQtySoldLY decimal(19,4) = NULL,
+    @decSumCOGSYTD decimal(19,4) = NULL,
+    @decSumCOGSLY decimal(19,4) = NULL,
+    @intSumNumTransYTD bigint = NULL,
+    @intSumNumTransLY bigint = NULL,
+    @bitAutoBuild bit = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strBarCode nvarchar(100) = NULL,
+    @decStandardCost decimal(19,4) = NULL,
+    @bitItemNumConvUsed bit = NULL,
+    @strSellUnit nvarchar(100) = NULL,
+    @strSellStockUnit nvarchar(100) = NULL,
+    @decSellFromStock decimal(19,4) = NULL,
+    @strItemSegment1 nvarchar(100) = NULL,
+    @strItemSegment2 nvarchar(100) = NULL,
+    @strItemSegment3 nvarchar(100) = NULL,
+    @strItemSegment4 nvarchar(100) = NULL,
+    @strInvNumConv nvarchar(100) = NULL,
+    @bitInvSerialType bit = NULL,
+    @strInvSerialType nvarchar(100) = NULL,
+    @decRepairCharge decimal(19,4) = NULL,
+    @strBarCode2 nvarchar(100) = NULL,
+    @bitVoucherEnabled bit = NULL,
+    @strVoucherCode nvarchar(100) = NULL,
+    @decDefSaleQty decimal(19,4) = NULL,
+    @strExtendedDesc nvarchar(max) = NULL,
+    @bitInvExtDescOnSI bit = NULL,
+    @bitInvExtDescOnSO bit = NULL,
+    @bitInvExtDescOnSQ bit = NULL,
+    @bitInvExtDescOnSFHQ bit = NULL,
+    @bitInvExtDescOnCR bit = NULL,
+    @bitInvExtDescOnPI bit = NULL,
+    @bitInvExtDescOnPO bit = NULL,
+    @bitInvExtDescOnPQ bit = NULL,
+    @bitWebstoreItem bit = NULL,
+    @decSumManuf decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strPartNumber], t.[strDesc], t.[strCategory], t.[intExpAcct], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[intBOMQty], t.[strAddInfo], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[strSellUnit], t.[strSellStockUnit], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[strInvSerialType], t.[strBarCode2], t.[strVoucherCode], t.[strExtendedDesc], t.[intType], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[bitAutoBuild], t.[decStandardCost], t.[bitItemNumConvUsed], t.[decSellFromStock], t.[bitInvSerialType], t.[decRepairCharge], t.[bitVoucherEnabled], t.[decDefSaleQty], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
+    FROM [dbo].[tblInv] t
+    WHERE (@strPartNumber IS NULL OR t.[strPartNumber] = @strPartNumber)
+      AND (@strDesc IS NULL OR t.[strDesc] = @strDesc)
+      AND (@intType IS NULL OR t.[intType] = @intType)
+      AND (@strCategory IS NULL OR t.[strCategory] = @strCategory)
+      AND (@intExpAcct IS NULL OR t.[intExpAcct] = @intExpAcct)
+      AND (@decCostOnPO IS NULL OR t.[decCostOnPO] = @decCostOnPO)
+      AND (@bitUseLPPOnPO IS NULL OR t.[bitUseLPPOnPO] = @bitUseLPPOnPO)
+      AND (@intReorderQty IS NULL OR t.[intReorderQty] = @intReorderQty)
+      AND (@strBuyUnit IS NULL OR t.[strBuyUnit] = @strBuyUnit)
+      AND (@strStockUnit IS NULL OR t.[strStockUnit] = @strStockUnit)
+      AND (@decBuyToStock IS NULL OR t.[decBuyToStock] = @decBuyToStock)
+      AND (@bitAllowPriceChg IS NULL OR t.[bitAllowPriceChg] = @bitAllowPriceChg)
+      AND (@dteDateLastSale IS NULL OR t.[dteDateLastSale] = @dteDateLastSale)
+      AND (@dteLastPurchase IS NULL OR t.[dteLastPurchase] = @dteLastPurchase)
+      AND (@decLastPPUnit IS NULL OR t.[decLastPPUnit] = @decLastPPUnit)
+      AND (@dteLastUpdated IS NULL OR t.[dteLastUpdated] = @dteLastUpdated)
+      AND (@bitUseBOM IS NULL OR t.[bitUseBOM] = @bitUseBOM)
+      AND (@intBOMQty IS NULL OR t.[intBOMQty] = @intBOMQty)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+      AND (@decSumAvail IS NULL OR t.[decSumAvail] = @decSumAvail)
+      AND (@decSumAlloc IS NULL OR t.[decSumAlloc] = @decSumAlloc)
+      AND (@decSumOnHand IS NULL OR t.[decSumOnHand] = @decSumOnHand)
+      AND (@decSumValue IS NULL OR t.[decSumValue] = @decSumValue)
+      AND (@decSumOnOrder IS NULL OR t.[decSumOnOrder] = @decSumOnOrder)
+      AND (@decSumOpenQty IS NULL OR t.[decSumOpenQty] = @decSumOpenQty)
+      AND (@decSumOpenValue IS NULL OR t.[decSumOpenValue] = @decSumOpenValue)
+      AND (@decSumValYearStart IS NULL OR t.[decSumValYearStart] = @decSumValYearStart)
+      AND (@decSumQtyYearStart IS NULL OR t.[decSumQtyYearStart] = @decSumQtyYearStart)
+      AND (@decSumAmtSoldYTD IS NULL OR t.[decSumAmtSoldYTD] = @decSumAmtSoldYTD)
+      AND (@decSumAmtSoldLY IS NULL OR t.[decSumAmtSoldLY] = @decSumAmtSoldLY)
+      AND (@decSumQtySoldYTD IS NULL OR t.[decSumQtySoldYTD] = @decSumQtySoldYTD)
+      AND (@decSumQtySoldLY IS NULL OR t.[decSumQtySoldLY] = @decSumQtySoldLY)
+      AND (@decSumCOGSYTD IS NULL OR t.[decSumCOGSYTD] = @decSumCOGSYTD)
+      AND (@decSumCOGSLY IS NULL OR t.[decSumCOGSLY] = @decSumCOGSLY)
+      AND (@intSumNumTransYTD IS NULL OR t.[intSumNumTransYTD] = @intSumNumTransYTD)
+      AND (@intSumNumTransLY IS NULL OR t.[intSumNumTransLY] = @intSumNumTransLY)
+      AND (@bitAutoBuild IS NULL OR t.[bitAutoBuild] = @bitAutoBuild)
+      AND (@strField1 IS NULL OR t.[strField1] = @strField1)
+      AND (@strField2 IS NULL OR t.[strField2] = @strField2)
+      AND (@strField3 IS NULL OR t.[strField3] = @strField3)
+      AND (@strField4 IS NULL OR t.[strField4] = @strField4)
+      AND (@strField5 IS NULL OR t.[strField5] = @strField5)
+      AND (@strField6 IS NULL OR t.[strField6] = @strField6)
+      AND (@strBarCode IS NULL OR t.[strBarCode] = @strBarCode)
+      AND (@decStandardCost IS NULL OR t.[decStandardCost] = @decStandardCost)
+      AND (@bitItemNumConvUsed IS NULL OR t.[bitItemNumConvUsed] = @bitItemNumConvUsed)
+      AND (@strSellUnit IS NULL OR t.[strSellUnit] = @strSellUnit)
+      AND (@strSellStockUnit IS NULL OR t.[strSellStockUnit] = @strSellStockUnit)
+      AND (@decSellFromStock IS NULL OR t.[decSellFromStock] = @decSellFromStock)
+      AND (@strItemSegment1 IS NULL OR t.[strItemSegment1] = @strItemSegment1)
+      AND (@strItemSegment2 IS NULL OR t.[strItemSegment2] = @strItemSegment2)
+      AND (@strItemSegment3 IS NULL OR t.[strItemSegment3] = @strItemSegment3)
+      AND (@strItemSegment4 IS NULL OR t.[strItemSegment4] = @strItemSegment4)
+      AND (@strInvNumConv IS NULL OR t.[strInvNumConv] = @strInvNumConv)
+      AND (@bitInvSerialType IS NULL OR t.[bitInvSerialType] = @bitInvSerialType)
+      AND (@strInvSerialType IS NULL OR t.[strInvSerialType] = @strInvSerialType)
+      AND (@decRepairCharge IS NULL OR t.[decRepairCharge] = @decRepairCharge)
+      AND (@strBarCode2 IS NULL OR t.[strBarCode2] = @strBarCode2)
+      AND (@bitVoucherEnabled IS NULL OR t.[bitVoucherEnabled] = @bitVoucherEnabled)
+      AND (@strVoucherCode IS NULL OR t.[strVoucherCode] = @strVoucherCode)
+      AND (@decDefSaleQty IS NULL OR t.[decDefSaleQty] = @decDefSaleQty)
+      AND (@bitInvExtDescOnSI IS NULL OR t.[bitInvExtDescOnSI] = @bitInvExtDescOnSI)
+      AND (@bitInvExtDescOnSO IS NULL OR t.[bitInvExtDescOnSO] = @bitInvExtDescOnSO)
+      AND (@bitInvExtDescOnSQ IS NULL OR t.[bitInvExtDescOnSQ] = @bitInvExtDescOnSQ)
+      AND (@bitInvExtDescOnSFHQ IS NULL OR t.[bitInvExtDescOnSFHQ] = @bitInvExtDescOnSFHQ)
+      AND (@bitInvExtDescOnCR IS NULL OR t.[bitInvExtDescOnCR] = @bitInvExtDescOnCR)
+      AND (@bitInvExtDescOnPI IS NULL OR t.[bitInvExtDescOnPI] = @bitInvExtDescOnPI)
+      AND (@bitInvExtDescOnPO IS NULL OR t.[bitInvExtDescOnPO] = @bitInvExtDescOnPO)
+      AND (@bitInvExtDescOnPQ IS NULL OR t.[bitInvExtDescOnPQ] = @bitInvExtDescOnPQ)
+      AND (@bitWebstoreItem IS NULL OR t.[bitWebstoreItem] = @bitWebstoreItem)
+      AND (@decSumManuf IS NULL OR t.[decSumManuf] = @decSumManuf)
+    ORDER BY t.[strPartNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInv_Select]
+    @strPartNumber nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strPartNumber], t.[strDesc], t.[strCategory], t.[intExpAcct], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[intBOMQty], t.[strAddInfo], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[strSellUnit], t.[strSellStockUnit], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[strInvSerialType], t.[strBarCode2], t.[strVoucherCode], t.[strExtendedDesc], t.[intType], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[bitAutoBuild], t.[decStandardCost], t.[bitItemNumConvUsed], t.[decSellFromStock], t.[bitInvSerialType], t.[decRepairCharge], t.[bitVoucherEnabled], t.[decDefSaleQty], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
+    FROM [dbo].[tblInv] t
+    WHERE t.[strPartNumber] = @strPartNumber
+    ORDER BY t.[strPartNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInv_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strPartNumber], t.[strDesc], t.[strCategory], t.[intExpAcct], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[intBOMQty], t.[strAddInfo], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[strSellUnit], t.[strSellStockUnit], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[strInvSerialType], t.[strBarCode2], t.[strVoucherCode], t.[strExtendedDesc], t.[intType], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[bitAutoBuild], t.[decStandardCost], t.[bitItemNumConvUsed], t.[decSellFromStock], t.[bitInvSerialType], t.[decRepairCharge], t.[bitVoucherEnabled], t.[decDefSaleQty], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
+    FROM [dbo].[tblInv] t
+    ORDER BY t.[strPartNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendors_Select]
+    @strVendName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strVendName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strPhone], t.[strCellPhone], t.[strFax], t.[strEmail], t.[strVAT], t.[strCK], t.[intDelMethod], t.[intExpAcct], t.[strContact], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strTaxCode], t.[strNotes], t.[strVendDesc], t.[strCountry], t.[strTerm], t.[intDept], t.[strCurrency], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strVendCategory], t.[strCountryCode], t.[strTenderType], t.[strWithholdTaxCode], t.[decBalDue], t.[decYTDPurch], t.[decOpenOrders], t.[bitInventoryVendor], t.[bitExpenseVendor], t.[bitInactive], t.[dteLastUpdated], t.[dteSince], t.[uID], t.[decBalDueF], t.[decYTDPurchF], t.[decOpenOrdersF], t.[decTradeDiscPerc], t.[bitWithholdTax]
+    FROM [dbo].[tblVendors] t
+    WHERE t.[strVendName] = @strVendName
+    ORDER BY t.[strVendName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustomerContacts_Search]
+    @lngID bigint = NULL,
+    @strName nvarchar(255) = NULL,
+    @strCustName nvarchar(255) = NULL,
+    @intJobTitle bigint = NULL,
+    @strEmail nvarchar(255) = NULL,
+    @strTel nvarchar(100) = NULL,
+    @strFax nvarchar(100) = NULL,
+    @strCell nvarchar(100) = NULL,
+    @strStreet1 nvarchar(100) = NULL,
+    @strStreet2 nvarchar(100) = NULL,
+    @strCity nvarchar(100) = NULL,
+    @strProvince nvarchar(100) = NULL,
+    @strPostal nvarchar(100) = NULL,
+    @strNotes nvarchar(max) = NULL,
+    @strFacebook nvarchar(100) = NULL,
+    @strLinkedIn nvarchar(100) = NULL,
+    @strSkype nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strName], t.[strCustName], t.[intJobTitle], t.[strEmail], t.[strTel], t.[strFax], t.[strCell], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strNotes], t.[strFacebook], t.[strLinkedIn], t.[strSkype], t.[imgPicture]
+    FROM [dbo].[tblCustomerContacts] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strName IS NULL OR t.[strName] = @strName)
+      AND (@strCustName IS NULL OR t.[strCustName] = @strCustName)
+      AND (@intJobTitle IS NULL OR t.[intJobTitle] = @intJobTitle)
+      AND (@strEmail IS NULL OR t.[strEmail] = @strEmail)
+      AND (@strTel IS NULL OR t.[strTel] = @strTel)
+      AND (@strFax IS NULL OR t.[strFax] = @strFax)
+      AND (@strCell IS NULL OR t.[strCell] = @strCell)
+      AND (@strStreet1 IS NULL OR t.[strStreet1] = @strStreet1)
+      AND (@strStreet2 IS NULL OR t.[strStreet2] = @strStreet2)
+      AND (@strCity IS NULL OR t.[strCity] = @strCity)
+      AND (@strProvince IS NULL OR t.[strProvince] = @strProvince)
+      AND (@strPostal IS NULL OR t.[strPostal] = @strPostal)
+      AND (@strFacebook IS NULL OR t.[strFacebook] = @strFacebook)
+      AND (@strLinkedIn IS NULL OR t.[strLinkedIn] = @strLinkedIn)
+      AND (@strSkype IS NULL OR t.[strSkype] = @strSkype)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prVendorContacts_Search]
+    @lngID bigint = NULL,
+    @strName nvarchar(255) = NULL,
+    @strVendName nvarchar(255) = NULL,
+    @intJobTitle bigint = NULL,
+    @strEmail nvarchar(255) = NULL,
+    @strTel nvarchar(100) = NULL,
+    @strFax nvarchar(100) = NULL,
+    @strCell nvarchar(100) = NULL,
+    @strStreet1 nvarchar(100) = NULL,
+    @strStreet2 nvarchar(100) = NULL,
+    @strCity nvarchar(100) = NULL,
+    @strProvince nvarchar(100) = NULL,
+    @strPostal nvarchar(100) = NULL,
+    @strNotes nvarchar(max) = NULL,
+    @strFacebook nvarchar(100) = NULL,
+    @strLinkedIn nvarchar(100) = NULL,
+    @strSkype nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strName], t.[strVendName], t.[intJobTitle], t.[strEmail], t.[strTel], t.[strFax], t.[strCell], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strNotes], t.[strFacebook], t.[strLinkedIn], t.[strSkype], t.[imgPicture]
+    FROM [dbo].[tblVendorContacts] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strName IS NULL OR t.[strName] = @strName)
+      AND (@strVendName IS NULL OR t.[strVendName] = @strVendName)
+      AND (@intJobTitle IS NULL OR t.[intJobTitle] = @intJobTitle)
+      AND (@strEmail IS NULL OR t.[strEmail] = @strEmail)
+      AND (@strTel IS NULL OR t.[strTel] = @strTel)
+      AND (@strFax IS NULL OR t.[strFax] = @strFax)
+      AND (@strCell IS NULL OR t.[strCell] = @strCell)
+      AND (@strStreet1 IS NULL OR t.[strStreet1] = @strStreet1)
+      AND (@strStreet2 IS NULL OR t.[strStreet2] = @strStreet2)
+      AND (@strCity IS NULL OR t.[strCity] = @strCity)
+      AND (@strProvince IS NULL OR t.[strProvince] = @strProvince)
+      AND (@strPostal IS NULL OR t.[strPostal] = @strPostal)
+      AND (@strFacebook IS NULL OR t.[strFacebook] = @strFacebook)
+      AND (@strLinkedIn IS NULL OR t.[strLinkedIn] = @strLinkedIn)
+      AND (@strSkype IS NULL OR t.[strSkype] = @strSkype)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prNonDisposedAssetsDepreciationHistory_Search]
+    @lngID bigint = NULL,
+    @strAssetCode nvarchar(100) = NULL,
+    @dteDepreciationDate datetime = NULL,
+    @decOtherValue1 decimal(19,4) = NULL,
+    @decOtherValue2 decimal(19,4) = NULL,
+    @decOtherValue3 decimal(19,4) = NULL,
+    @decOtherValue4 decimal(19,4) = NULL,
+    @decOtherValue5 decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[lngID], t.[strAssetCode], t.[dteDepreciationDate], t.[decOtherValue1], t.[decOtherValue2], t.[decOtherValue3], t.[decOtherValue4], t.[decOtherValue5]
+    FROM [dbo].[tblDepreciationHistory] t
+    WHERE (@lngID IS NULL OR t.[lngID] = @lngID)
+      AND (@strAssetCode IS NULL OR t.[strAssetCode] = @strAssetCode)
+      AND (@dteDepreciationDate IS NULL OR t.[dteDepreciationDate] = @dteDepreciationDate)
+      AND (@decOtherValue1 IS NULL OR t.[decOtherValue1] = @decOtherValue1)
+      AND (@decOtherValue2 IS NULL OR t.[decOtherValue2] = @decOtherValue2)
+      AND (@decOtherValue3 IS NULL OR t.[decOtherValue3] = @decOtherValue3)
+      AND (@decOtherValue4 IS NULL OR t.[decOtherValue4] = @decOtherValue4)
+      AND (@decOtherValue5 IS NULL OR t.[decOtherValue5] = @decOtherValue5)
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblAssets] a WHERE a.[strAssetCode] = t.[strAssetCode] AND a.[dteDisposalDate] IS NOT NULL)
+    ORDER BY t.[lngID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccounts_UpdateGroupCodeTypeClass]
+    @intGLNumber nvarchar(50),
+    @intGroupCode int = NULL,
+    @intAccType int = NULL,
+    @intAccClass int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblAccounts] SET
+        [intGroupCode] = ISNULL(@intGroupCode, [intGroupCode]),
+        [intAccType] = ISNULL(@intAccType, [intAccType]),
+        [intAccClass] = ISNULL(@intAccClass, [intAccClass])
+    WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetAccountsLYCount]
+    @intGLNumber nvarchar(50)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT COUNT(*) FROM [dbo].[tblAccountsLY] WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetAccountsHistCount]
+    @intGLNumber nvarchar(50),
+    @uidYearID uniqueidentifier
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT COUNT(*) FROM [dbo].[tblAccountsHist] WHERE [intGLNumber] = @intGLNumber AND [uidYearID] = @uidYearID;
+END
+GO
+
+-- Copies an account into last year's accounts (a new account added after the year end).
+CREATE PROCEDURE [dbo].[prAccountsLYFromAccounts_Add]
+    @intGLNumber nvarchar(50)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblAccountsLY] ([intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost], [bitLinkGoodsInTransit], [bitLinkAPVendMast], [bitLinkPrepayVendMast], [bitLinkARCustMast], [bitLinkDepositCustMast])
+    SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost], [bitLinkGoodsInTransit], [bitLinkAPVendMast], [bitLinkPrepayVendMast], [bitLinkARCustMast], [bitLinkDepositCustMast] FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+-- Copies an account into the accounts of one history year.
+CREATE PROCEDURE [dbo].[prAccountsHistFromAccounts_Add]
+    @intGLNumber nvarchar(50),
+    @uidYearID uniqueidentifier
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblAccountsHist] ([uidYearID], [intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost], [bitLinkGoodsInTransit], [bitLinkAPVendMast], [bitLinkPrepayVendMast], [bitLinkARCustMast], [bitLinkDepositCustMast])
+    SELECT @uidYearID, [intGLNumber], [strDesc], [intAccType], [intGroupCode], [intAccClass], [bitInactive], [decOpenBalance], [decBalance], [decLYOpenBalance], [decLYEndBalance], [bitBank], [bitRecon], [bitInventory], [bitBudget], [bitUsed], [bitUsedLY], [bitLinkREarnings], [bitLinkCEarnings], [bitLinkAP], [bitLinkPurDisc], [bitLinkAR], [bitLinkSalesDisc], [bitLinkAssCosts], [bitLinkAdjWriteOff], [bitIsLinkedAccount], [bitDefBank], [bitLinkDeposit], [bitLinkPrePay], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [bitLinkExc], [bitAllowCenters], [intCheqNumber], [strCurrency], [decOpenBalanceF], [decBalanceF], [decLYOpenBalanceF], [decLYEndBalanceF], [bitLinkGRV], [bitLinkAddCost], [bitLinkDelAdvice], [bitLinkWIP], [bitLinkManStandardCost], [bitLinkGoodsInTransit], [bitLinkAPVendMast], [bitLinkPrepayVendMast], [bitLinkARCustMast], [bitLinkDepositCustMast] FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @intGLNumber;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAcctHist_SelectAllYearId]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [uidYearID] FROM [dbo].[tblAcctHist] ORDER BY [dteYearStart];
+END
+GO
+
+-- Renumbers an account in the account tables; the description (and type, group and class when
+-- given) come with it.
+CREATE PROCEDURE [dbo].[prAccountNumber_Update]
+    @intGLNumberOld nvarchar(50),
+    @intGLNumberNew nvarchar(50),
+    @strDesc nvarchar(255) = NULL,
+    @intAccType int = NULL,
+    @intGroupCode int = NULL,
+    @intAccClass int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblAccounts] SET
+        [intGLNumber] = @intGLNumberNew,
+        [strDesc] = ISNULL(@strDesc, [strDesc]),
+        [intAccType] = ISNULL(@intAccType, [intAccType]),
+        [intGroupCode] = ISNULL(@intGroupCode, [intGroupCode]),
+        [intAccClass] = ISNULL(@intAccClass, [intAccClass])
+    WHERE [intGLNumber] = @intGLNumberOld;
+    UPDATE [dbo].[tblAccountsLY] SET [intGLNumber] = @intGLNumberNew WHERE [intGLNumber] = @intGLNumberOld;
+    UPDATE [dbo].[tblAccountsHist] SET [intGLNumber] = @intGLNumberNew WHERE [intGLNumber] = @intGLNumberOld;
+    UPDATE [dbo].[tblAccountsSec] SET [intGLNumber] = @intGLNumberNew WHERE [intGLNumber] = @intGLNumberOld;
+    UPDATE [dbo].[tblAccountsDept] SET [intGLNumber] = @intGLNumberNew WHERE [intGLNumber] = @intGLNumberOld;
+    UPDATE [dbo].[tblAcctBudgets] SET [intGLNumber] = @intGLNumberNew WHERE [intGLNumber] = @intGLNumberOld;
+END
+GO
+
+-- Assets still in use with what the depreciation run posts to: the asset type's accumulated
+-- depreciation and expense accounts (with their descriptions), depreciation codes and GL flags.
+CREATE PROCEDURE [dbo].[prGetDepreciatableAssets]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCode], t.[intDepAccNo], dep.[strDesc] AS [AccumulatedAccDesc], t.[intExpAccNo], exp.[strDesc] AS [DepreciationDesc],
+        a.[strDepreciationCode1], a.[strDepreciationCode2], a.[strDepreciationCode3], a.[strDepreciationCode4], a.[strDepreciationCode5],
+        a.[strAssetCode], a.[dteDepreciateFrom], ISNULL(a.[decDepreciableValue], 0) AS [DepreciableValue],
+        ISNULL(t.[blnUpdateGLCode1], 0) AS [blnUpdateGLCode1], ISNULL(t.[blnUpdateGLCode2], 0) AS [blnUpdateGLCode2], ISNULL(t.[blnUpdateGLCode3], 0) AS [blnUpdateGLCode3],
+        ISNULL(t.[blnUpdateGLCode4], 0) AS [blnUpdateGLCode4], ISNULL(t.[blnUpdateGLCode5], 0) AS [blnUpdateGLCode5],
+        ISNULL(a.[decPurchasePrice], 0) AS [decPurchasePrice]
+    FROM [dbo].[tblAssets] a
+    INNER JOIN [dbo].[tblAssetTypes] t ON t.[strCode] = a.[strAssetTypeCode]
+    LEFT JOIN [dbo].[tblAccounts] dep ON dep.[intGLNumber] = t.[intDepAccNo]
+    LEFT JOIN [dbo].[tblAccounts] exp ON exp.[intGLNumber] = t.[intExpAccNo]
+    WHERE a.[dteDisposalDate] IS NULL
+    ORDER BY a.[strAssetCode];
+END
+GO

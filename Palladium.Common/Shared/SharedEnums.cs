@@ -1,0 +1,11 @@
+using System.ComponentModel;
+
+namespace Palladium.Common.Shared
+{
+    public enum HorzAlignment
+    {
+        Near = 0,
+        Far = 1,
+    }
+
+}

@@ -1,0 +1,8 @@
+namespace Palladium.Entities.CommonEntity
+{
+    public enum EnumPriceCheckType
+    {
+
+    }
+
+}

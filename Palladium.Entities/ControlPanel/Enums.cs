@@ -1,0 +1,9 @@
+namespace Palladium.Entities.ControlPanel
+{
+    public enum CashGuardConfigType
+    {
+        COM = 0,
+        API = 1,
+    }
+
+}

@@ -1,0 +1,39 @@
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using Palladium.Entities;
+using Palladium.Entities.AccountsPayable;
+using Palladium.Entities.AccountsReceivable;
+using Palladium.Entities.AutoComplete;
+using Palladium.Entities.Business;
+using Palladium.Entities.Commands;
+using Palladium.Entities.CommonAccessTools;
+using Palladium.Entities.CommonEntity;
+using Palladium.Entities.CommonEntity.GAAP;
+using Palladium.Entities.ControlPanel;
+using Palladium.Entities.DataFields;
+using Palladium.Entities.File;
+using Palladium.Entities.HelperEntities;
+using Palladium.Entities.Inventory;
+using Palladium.Entities.LogIn;
+using Palladium.Entities.PartialEntities;
+using Palladium.Entities.PointOfSale;
+using Palladium.Entities.Project;
+using Palladium.Entities.Sales;
+using Palladium.Entities.VisualAid;
+using Palladium.Entities.Workshop;
+using Palladium.Entities.Yodlee;
+using Palladium.Entities.YodleeEntities;
+
+namespace Palladium.Entities.PartialEntities
+{
+    public partial class SummaryDetailEntity : BaseEntity
+    {
+        private int _month;
+        public int Month { get { return _month; } set { _month = value; OnPropertyChanged(nameof(Month)); } }
+        private string _profit;
+        public string Profit { get { return _profit; } set { _profit = value; OnPropertyChanged(nameof(Profit)); } }
+        private decimal _expense;
+        public decimal Expense { get { return _expense; } set { _expense = value; OnPropertyChanged(nameof(Expense)); } }
+    }
+}

@@ -1,0 +1,37 @@
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using Palladium.Entities;
+using Palladium.Entities.AccountsPayable;
+using Palladium.Entities.AccountsReceivable;
+using Palladium.Entities.AutoComplete;
+using Palladium.Entities.Business;
+using Palladium.Entities.Commands;
+using Palladium.Entities.CommonAccessTools;
+using Palladium.Entities.CommonEntity;
+using Palladium.Entities.CommonEntity.GAAP;
+using Palladium.Entities.ControlPanel;
+using Palladium.Entities.DataFields;
+using Palladium.Entities.File;
+using Palladium.Entities.HelperEntities;
+using Palladium.Entities.Inventory;
+using Palladium.Entities.LogIn;
+using Palladium.Entities.PartialEntities;
+using Palladium.Entities.PointOfSale;
+using Palladium.Entities.Project;
+using Palladium.Entities.Sales;
+using Palladium.Entities.VisualAid;
+using Palladium.Entities.Workshop;
+using Palladium.Entities.Yodlee;
+using Palladium.Entities.YodleeEntities;
+
+namespace Palladium.Entities.Sales
+{
+    public partial class InvCatSecCustomEntity : BaseEntity
+    {
+        private string _catName;
+        public string CatName { get { return _catName; } set { _catName = value; OnPropertyChanged(nameof(CatName)); } }
+        private string _userName;
+        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+    }
+}
