@@ -4,9 +4,9 @@ using System.Data;
 using System.Resources;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.SectionReportModel;
-using Obberen.Report.CS.Datasets;
+using Palladium.Report.CS.Datasets;
 
-namespace Obberen.Report.CS.Reports
+namespace Palladium.Report.CS.Reports
 {
     /// <summary>
     /// Section report of commission detail per sales person, bound to the dsSalesRepCommission
@@ -192,7 +192,7 @@ namespace Obberen.Report.CS.Reports
             this.line4 = new GrapeCity.ActiveReports.SectionReportModel.Line();
             this.line5 = new GrapeCity.ActiveReports.SectionReportModel.Line();
             this.label10 = new GrapeCity.ActiveReports.SectionReportModel.Label();
-            this.dsSalesRepCommission1 = new Obberen.Report.CS.Datasets.dsSalesRepCommission();
+            this.dsSalesRepCommission1 = new Palladium.Report.CS.Datasets.dsSalesRepCommission();
             this.CoName = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
             this.StartDate = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
             this.EndDate = new GrapeCity.ActiveReports.SectionReportModel.Parameter();

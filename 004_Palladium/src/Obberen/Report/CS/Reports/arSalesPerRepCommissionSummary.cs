@@ -5,10 +5,10 @@ using System.Text;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document.Section;
 using GrapeCity.ActiveReports.SectionReportModel;
-using Obberen.Report.CS.Datasets;
+using Palladium.Report.CS.Datasets;
 using System.Data.SqlClient;
 using System.Text.RegularExpressions;
-namespace Obberen.Report.CS.Reports
+namespace Palladium.Report.CS.Reports
 {
 	/// <summary>
 	/// Summary description for arSalesPerRepCommissionSummary.
@@ -83,7 +83,7 @@ namespace Obberen.Report.CS.Reports
         /// <summary>
         /// The bound DataField names must match this dataset's columns, or the cells render empty.
         /// </summary>
-        public Obberen.Report.CS.Datasets.dsSalesRepCommissionSummary dsSalesRepCommissionSummary1;
+        public Palladium.Report.CS.Datasets.dsSalesRepCommissionSummary dsSalesRepCommissionSummary1;
         public GrapeCity.ActiveReports.SectionReportModel.Parameter CoName;
         /// <summary>
         /// The period values are used verbatim in both the title and the commission link.
@@ -133,7 +133,7 @@ namespace Obberen.Report.CS.Reports
             this.line4 = new GrapeCity.ActiveReports.SectionReportModel.Line();
             this.line5 = new GrapeCity.ActiveReports.SectionReportModel.Line();
             this.label1 = new GrapeCity.ActiveReports.SectionReportModel.Label();
-            this.dsSalesRepCommissionSummary1 = new Obberen.Report.CS.Datasets.dsSalesRepCommissionSummary();
+            this.dsSalesRepCommissionSummary1 = new Palladium.Report.CS.Datasets.dsSalesRepCommissionSummary();
             this.CoName = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
             this.StartDate = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
             this.EndDate = new GrapeCity.ActiveReports.SectionReportModel.Parameter();

@@ -1,4 +1,4 @@
-namespace Obberen.Report.CS.Reports.Workshop
+namespace Palladium.Report.CS.Reports.Workshop
 {
 	/// <summary>
 	/// Summary description for arJobHistoryDetailReport.
@@ -57,7 +57,7 @@ namespace Obberen.Report.CS.Reports.Workshop
 		/// <summary>
 		/// The caller fills this, and the report reads it as its DataSource.
 		/// </summary>
-		public Obberen.Report.CS.Datasets.Workshop.dsJobHistory dsJobHistory1;
+		public Palladium.Report.CS.Datasets.Workshop.dsJobHistory dsJobHistory1;
 		private GrapeCity.ActiveReports.SectionReportModel.TextBox txtOwner;
 		private GrapeCity.ActiveReports.SectionReportModel.TextBox textBox1;
 		private GrapeCity.ActiveReports.SectionReportModel.TextBox textBox2;
@@ -119,7 +119,7 @@ namespace Obberen.Report.CS.Reports.Workshop
 			this.groupFooter2 = new GrapeCity.ActiveReports.SectionReportModel.GroupFooter();
 			this.totalRevenue = new GrapeCity.ActiveReports.SectionReportModel.TextBox();
 			this.line4 = new GrapeCity.ActiveReports.SectionReportModel.Line();
-			this.dsJobHistory1 = new Obberen.Report.CS.Datasets.Workshop.dsJobHistory();
+			this.dsJobHistory1 = new Palladium.Report.CS.Datasets.Workshop.dsJobHistory();
 			this.label3 = new GrapeCity.ActiveReports.SectionReportModel.Label();
 			this.label4 = new GrapeCity.ActiveReports.SectionReportModel.Label();
 			this.label5 = new GrapeCity.ActiveReports.SectionReportModel.Label();

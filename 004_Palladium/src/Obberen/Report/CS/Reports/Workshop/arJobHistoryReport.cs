@@ -5,9 +5,9 @@ using System.Drawing;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document.Section;
 using GrapeCity.ActiveReports.SectionReportModel;
-using Obberen.Report.CS.Datasets.Workshop;
+using Palladium.Report.CS.Datasets.Workshop;
 
-namespace Obberen.Report.CS.Reports.Workshop
+namespace Palladium.Report.CS.Reports.Workshop
 {
     public class arJobHistoryReport : SectionReport
     {
@@ -58,7 +58,7 @@ namespace Obberen.Report.CS.Reports.Workshop
         /// Detail boxes read this dataset's columns by name (Date, JobNumber, Total and others), so
         /// a renamed column must be renamed in its DataField too.
         /// </summary>
-        public Obberen.Report.CS.Datasets.Workshop.dsJobHistory dsJobHistory1;
+        public Palladium.Report.CS.Datasets.Workshop.dsJobHistory dsJobHistory1;
         private GroupHeader groupHeader1 = null;
         private GroupFooter groupFooter1 = null;
         private TextBox textOwner = null;
@@ -118,7 +118,7 @@ namespace Obberen.Report.CS.Reports.Workshop
             this.CoName = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
             this.ReportFooter = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
             this.ReportHeader = new GrapeCity.ActiveReports.SectionReportModel.Parameter();
-            this.dsJobHistory1 = new Obberen.Report.CS.Datasets.Workshop.dsJobHistory();
+            this.dsJobHistory1 = new Palladium.Report.CS.Datasets.Workshop.dsJobHistory();
             this.groupHeader1 = new GrapeCity.ActiveReports.SectionReportModel.GroupHeader();
             this.groupFooter1 = new GrapeCity.ActiveReports.SectionReportModel.GroupFooter();
             this.line8 = new GrapeCity.ActiveReports.SectionReportModel.Line();
