@@ -30,145 +30,145 @@ namespace Palladium.Entities
     public partial class AbbreviationEntity : BaseEntity
     {
         private string _abbreviation;
-        public string Abbreviation { get { return _abbreviation; } set { _abbreviation = value; OnPropertyChanged(nameof(Abbreviation)); } }
+        public string Abbreviation { get => _abbreviation; set => Set(ref _abbreviation, value); }
         private string _fullForm;
-        public string FullForm { get { return _fullForm; } set { _fullForm = value; OnPropertyChanged(nameof(FullForm)); } }
+        public string FullForm { get => _fullForm; set => Set(ref _fullForm, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private DateTime _dateAdded;
-        public DateTime DateAdded { get { return _dateAdded; } set { _dateAdded = value; OnPropertyChanged(nameof(DateAdded)); } }
+        public DateTime DateAdded { get => _dateAdded; set => Set(ref _dateAdded, value); }
     }
 
     public partial class AccountClassEntity : BaseEntity
     {
         private int _acctTypeID;
-        public int AcctTypeID { get { return _acctTypeID; } set { _acctTypeID = value; OnPropertyChanged(nameof(AcctTypeID)); } }
+        public int AcctTypeID { get => _acctTypeID; set => Set(ref _acctTypeID, value); }
         private int _acctClassID;
-        public int AcctClassID { get { return _acctClassID; } set { _acctClassID = value; OnPropertyChanged(nameof(AcctClassID)); } }
+        public int AcctClassID { get => _acctClassID; set => Set(ref _acctClassID, value); }
     }
 
     public partial class AccountClassPickerDisplayEntity : BaseEntity
     {
         private string _accountClass;
-        public string AccountClass { get { return _accountClass; } set { _accountClass = value; OnPropertyChanged(nameof(AccountClass)); } }
+        public string AccountClass { get => _accountClass; set => Set(ref _accountClass, value); }
         private string _accountType;
-        public string AccountType { get { return _accountType; } set { _accountType = value; OnPropertyChanged(nameof(AccountType)); } }
+        public string AccountType { get => _accountType; set => Set(ref _accountType, value); }
     }
 
     public partial class AccountEntity : BaseEntity
     {
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _accClass;
-        public int AccClass { get { return _accClass; } set { _accClass = value; OnPropertyChanged(nameof(AccClass)); } }
+        public int AccClass { get => _accClass; set => Set(ref _accClass, value); }
         private decimal _balance;
-        public decimal Balance { get { return _balance; } set { _balance = value; OnPropertyChanged(nameof(Balance)); } }
+        public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private bool _linkAR;
-        public bool LinkAR { get { return _linkAR; } set { _linkAR = value; OnPropertyChanged(nameof(LinkAR)); } }
+        public bool LinkAR { get => _linkAR; set => Set(ref _linkAR, value); }
         private bool _linkAP;
-        public bool LinkAP { get { return _linkAP; } set { _linkAP = value; OnPropertyChanged(nameof(LinkAP)); } }
+        public bool LinkAP { get => _linkAP; set => Set(ref _linkAP, value); }
         private decimal _openBalance;
-        public decimal OpenBalance { get { return _openBalance; } set { _openBalance = value; OnPropertyChanged(nameof(OpenBalance)); } }
+        public decimal OpenBalance { get => _openBalance; set => Set(ref _openBalance, value); }
         private decimal _lYEndBalance;
-        public decimal LYEndBalance { get { return _lYEndBalance; } set { _lYEndBalance = value; OnPropertyChanged(nameof(LYEndBalance)); } }
+        public decimal LYEndBalance { get => _lYEndBalance; set => Set(ref _lYEndBalance, value); }
         private bool _linkCEarnings;
-        public bool LinkCEarnings { get { return _linkCEarnings; } set { _linkCEarnings = value; OnPropertyChanged(nameof(LinkCEarnings)); } }
+        public bool LinkCEarnings { get => _linkCEarnings; set => Set(ref _linkCEarnings, value); }
         private bool _linkDeposit;
-        public bool LinkDeposit { get { return _linkDeposit; } set { _linkDeposit = value; OnPropertyChanged(nameof(LinkDeposit)); } }
+        public bool LinkDeposit { get => _linkDeposit; set => Set(ref _linkDeposit, value); }
         private bool _linkPrePay;
-        public bool LinkPrePay { get { return _linkPrePay; } set { _linkPrePay = value; OnPropertyChanged(nameof(LinkPrePay)); } }
+        public bool LinkPrePay { get => _linkPrePay; set => Set(ref _linkPrePay, value); }
         private decimal _lYOpenBalance;
-        public decimal LYOpenBalance { get { return _lYOpenBalance; } set { _lYOpenBalance = value; OnPropertyChanged(nameof(LYOpenBalance)); } }
+        public decimal LYOpenBalance { get => _lYOpenBalance; set => Set(ref _lYOpenBalance, value); }
         private bool _linkREarnings;
-        public bool LinkREarnings { get { return _linkREarnings; } set { _linkREarnings = value; OnPropertyChanged(nameof(LinkREarnings)); } }
+        public bool LinkREarnings { get => _linkREarnings; set => Set(ref _linkREarnings, value); }
         private string _linkPurDisc;
-        public string LinkPurDisc { get { return _linkPurDisc; } set { _linkPurDisc = value; OnPropertyChanged(nameof(LinkPurDisc)); } }
+        public string LinkPurDisc { get => _linkPurDisc; set => Set(ref _linkPurDisc, value); }
         private string _linkSalesDisc;
-        public string LinkSalesDisc { get { return _linkSalesDisc; } set { _linkSalesDisc = value; OnPropertyChanged(nameof(LinkSalesDisc)); } }
+        public string LinkSalesDisc { get => _linkSalesDisc; set => Set(ref _linkSalesDisc, value); }
         private string _linkAssCosts;
-        public string LinkAssCosts { get { return _linkAssCosts; } set { _linkAssCosts = value; OnPropertyChanged(nameof(LinkAssCosts)); } }
+        public string LinkAssCosts { get => _linkAssCosts; set => Set(ref _linkAssCosts, value); }
         private string _linkAdjWriteOff;
-        public string LinkAdjWriteOff { get { return _linkAdjWriteOff; } set { _linkAdjWriteOff = value; OnPropertyChanged(nameof(LinkAdjWriteOff)); } }
+        public string LinkAdjWriteOff { get => _linkAdjWriteOff; set => Set(ref _linkAdjWriteOff, value); }
         private bool _defBank;
-        public bool DefBank { get { return _defBank; } set { _defBank = value; OnPropertyChanged(nameof(DefBank)); } }
+        public bool DefBank { get => _defBank; set => Set(ref _defBank, value); }
         private bool _linkExc;
-        public bool LinkExc { get { return _linkExc; } set { _linkExc = value; OnPropertyChanged(nameof(LinkExc)); } }
+        public bool LinkExc { get => _linkExc; set => Set(ref _linkExc, value); }
         private string _linkGRV;
-        public string LinkGRV { get { return _linkGRV; } set { _linkGRV = value; OnPropertyChanged(nameof(LinkGRV)); } }
+        public string LinkGRV { get => _linkGRV; set => Set(ref _linkGRV, value); }
         private string _linkAddCost;
-        public string LinkAddCost { get { return _linkAddCost; } set { _linkAddCost = value; OnPropertyChanged(nameof(LinkAddCost)); } }
+        public string LinkAddCost { get => _linkAddCost; set => Set(ref _linkAddCost, value); }
         private string _linkDelAdvice;
-        public string LinkDelAdvice { get { return _linkDelAdvice; } set { _linkDelAdvice = value; OnPropertyChanged(nameof(LinkDelAdvice)); } }
+        public string LinkDelAdvice { get => _linkDelAdvice; set => Set(ref _linkDelAdvice, value); }
         private string _linkWIP;
-        public string LinkWIP { get { return _linkWIP; } set { _linkWIP = value; OnPropertyChanged(nameof(LinkWIP)); } }
+        public string LinkWIP { get => _linkWIP; set => Set(ref _linkWIP, value); }
         private string _linkManStandardCost;
-        public string LinkManStandardCost { get { return _linkManStandardCost; } set { _linkManStandardCost = value; OnPropertyChanged(nameof(LinkManStandardCost)); } }
+        public string LinkManStandardCost { get => _linkManStandardCost; set => Set(ref _linkManStandardCost, value); }
         private bool _isLinkWorkshopWIP;
-        public bool IsLinkWorkshopWIP { get { return _isLinkWorkshopWIP; } set { _isLinkWorkshopWIP = value; OnPropertyChanged(nameof(IsLinkWorkshopWIP)); } }
+        public bool IsLinkWorkshopWIP { get => _isLinkWorkshopWIP; set => Set(ref _isLinkWorkshopWIP, value); }
         private bool _isGoodsInTransit;
-        public bool IsGoodsInTransit { get { return _isGoodsInTransit; } set { _isGoodsInTransit = value; OnPropertyChanged(nameof(IsGoodsInTransit)); } }
+        public bool IsGoodsInTransit { get => _isGoodsInTransit; set => Set(ref _isGoodsInTransit, value); }
     }
 
     public partial class AccountImportExportEntity : BaseEntity
     {
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
         private int _accClass;
-        public int AccClass { get { return _accClass; } set { _accClass = value; OnPropertyChanged(nameof(AccClass)); } }
+        public int AccClass { get => _accClass; set => Set(ref _accClass, value); }
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private int _groupCode;
-        public int GroupCode { get { return _groupCode; } set { _groupCode = value; OnPropertyChanged(nameof(GroupCode)); } }
+        public int GroupCode { get => _groupCode; set => Set(ref _groupCode, value); }
         private string _loadSuccess;
-        public string LoadSuccess { get { return _loadSuccess; } set { _loadSuccess = value; OnPropertyChanged(nameof(LoadSuccess)); } }
+        public string LoadSuccess { get => _loadSuccess; set => Set(ref _loadSuccess, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
     }
 
     public partial class AccountNamingConCustomEntity : BaseEntity
@@ -178,79 +178,79 @@ namespace Palladium.Entities
     public partial class AccountPickerDisplayEntity : BaseEntity
     {
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
     }
 
     public partial class AccountSetsEntity : BaseEntity
     {
         private string _acctSet;
-        public string AcctSet { get { return _acctSet; } set { _acctSet = value; OnPropertyChanged(nameof(AcctSet)); } }
+        public string AcctSet { get => _acctSet; set => Set(ref _acctSet, value); }
         private string _gLRevenue;
-        public string GLRevenue { get { return _gLRevenue; } set { _gLRevenue = value; OnPropertyChanged(nameof(GLRevenue)); } }
+        public string GLRevenue { get => _gLRevenue; set => Set(ref _gLRevenue, value); }
         private string _gLExpCOGS;
-        public string GLExpCOGS { get { return _gLExpCOGS; } set { _gLExpCOGS = value; OnPropertyChanged(nameof(GLExpCOGS)); } }
+        public string GLExpCOGS { get => _gLExpCOGS; set => Set(ref _gLExpCOGS, value); }
         private bool _service;
-        public bool Service { get { return _service; } set { _service = value; OnPropertyChanged(nameof(Service)); } }
+        public bool Service { get => _service; set => Set(ref _service, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private string _gLAsset;
-        public string GLAsset { get { return _gLAsset; } set { _gLAsset = value; OnPropertyChanged(nameof(GLAsset)); } }
+        public string GLAsset { get => _gLAsset; set => Set(ref _gLAsset, value); }
         private string _gLVariance;
-        public string GLVariance { get { return _gLVariance; } set { _gLVariance = value; OnPropertyChanged(nameof(GLVariance)); } }
+        public string GLVariance { get => _gLVariance; set => Set(ref _gLVariance, value); }
         private bool _buyout;
-        public bool Buyout { get { return _buyout; } set { _buyout = value; OnPropertyChanged(nameof(Buyout)); } }
+        public bool Buyout { get => _buyout; set => Set(ref _buyout, value); }
     }
 
     public partial class AccountWithLY : BaseEntity
     {
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private decimal _openBalance;
-        public decimal OpenBalance { get { return _openBalance; } set { _openBalance = value; OnPropertyChanged(nameof(OpenBalance)); } }
+        public decimal OpenBalance { get => _openBalance; set => Set(ref _openBalance, value); }
         private decimal _lYEndBalance;
-        public decimal LYEndBalance { get { return _lYEndBalance; } set { _lYEndBalance = value; OnPropertyChanged(nameof(LYEndBalance)); } }
+        public decimal LYEndBalance { get => _lYEndBalance; set => Set(ref _lYEndBalance, value); }
         private decimal _variance;
-        public decimal Variance { get { return _variance; } set { _variance = value; OnPropertyChanged(nameof(Variance)); } }
+        public decimal Variance { get => _variance; set => Set(ref _variance, value); }
     }
 
     public partial class AccountsDeptBEntity : BaseEntity
     {
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
         private string _acctDept;
-        public string AcctDept { get { return _acctDept; } set { _acctDept = value; OnPropertyChanged(nameof(AcctDept)); } }
+        public string AcctDept { get => _acctDept; set => Set(ref _acctDept, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
     }
 
     public partial class AccountsDeptBLYEntity : BaseEntity
@@ -260,61 +260,61 @@ namespace Palladium.Entities
     public partial class AccountsLYEntity : BaseEntity
     {
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
         private int _accClass;
-        public int AccClass { get { return _accClass; } set { _accClass = value; OnPropertyChanged(nameof(AccClass)); } }
+        public int AccClass { get => _accClass; set => Set(ref _accClass, value); }
     }
 
     public partial class AccountsLegendEntity : BaseEntity
     {
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
         private int _gLNumberFrom;
-        public int GLNumberFrom { get { return _gLNumberFrom; } set { _gLNumberFrom = value; OnPropertyChanged(nameof(GLNumberFrom)); } }
+        public int GLNumberFrom { get => _gLNumberFrom; set => Set(ref _gLNumberFrom, value); }
         private int _gLNumberTo;
-        public int GLNumberTo { get { return _gLNumberTo; } set { _gLNumberTo = value; OnPropertyChanged(nameof(GLNumberTo)); } }
+        public int GLNumberTo { get => _gLNumberTo; set => Set(ref _gLNumberTo, value); }
         private string _accTypeDesc;
-        public string AccTypeDesc { get { return _accTypeDesc; } set { _accTypeDesc = value; OnPropertyChanged(nameof(AccTypeDesc)); } }
+        public string AccTypeDesc { get => _accTypeDesc; set => Set(ref _accTypeDesc, value); }
     }
 
     public partial class AcctBudgetEntity : BaseEntity
     {
         private string _budgetName;
-        public string BudgetName { get { return _budgetName; } set { _budgetName = value; OnPropertyChanged(nameof(BudgetName)); } }
+        public string BudgetName { get => _budgetName; set => Set(ref _budgetName, value); }
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
         private string _budgetDesc;
-        public string BudgetDesc { get { return _budgetDesc; } set { _budgetDesc = value; OnPropertyChanged(nameof(BudgetDesc)); } }
+        public string BudgetDesc { get => _budgetDesc; set => Set(ref _budgetDesc, value); }
     }
 
     public partial class AcctBudgetsLYEntity : BaseEntity
@@ -324,155 +324,155 @@ namespace Palladium.Entities
     public partial class AcctHistEntity : BaseEntity
     {
         private bool _isChecked;
-        public bool IsChecked { get { return _isChecked; } set { _isChecked = value; OnPropertyChanged(nameof(IsChecked)); } }
+        public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
         private Guid _yearID;
-        public Guid YearID { get { return _yearID; } set { _yearID = value; OnPropertyChanged(nameof(YearID)); } }
+        public Guid YearID { get => _yearID; set => Set(ref _yearID, value); }
     }
 
     public partial class ActionsTypeEntity : BaseEntity
     {
         private string _actionType;
-        public string ActionType { get { return _actionType; } set { _actionType = value; OnPropertyChanged(nameof(ActionType)); } }
+        public string ActionType { get => _actionType; set => Set(ref _actionType, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private bool _isEmailAction;
-        public bool IsEmailAction { get { return _isEmailAction; } set { _isEmailAction = value; OnPropertyChanged(nameof(IsEmailAction)); } }
+        public bool IsEmailAction { get => _isEmailAction; set => Set(ref _isEmailAction, value); }
         private string _actionDescription;
-        public string ActionDescription { get { return _actionDescription; } set { _actionDescription = value; OnPropertyChanged(nameof(ActionDescription)); } }
+        public string ActionDescription { get => _actionDescription; set => Set(ref _actionDescription, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
     }
 
     public partial class ActivityActionsStatusEntity : BaseEntity
     {
         private string _statusType;
-        public string StatusType { get { return _statusType; } set { _statusType = value; OnPropertyChanged(nameof(StatusType)); } }
+        public string StatusType { get => _statusType; set => Set(ref _statusType, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private int _statusGroup;
-        public int StatusGroup { get { return _statusGroup; } set { _statusGroup = value; OnPropertyChanged(nameof(StatusGroup)); } }
+        public int StatusGroup { get => _statusGroup; set => Set(ref _statusGroup, value); }
         private string _statusDescription;
-        public string StatusDescription { get { return _statusDescription; } set { _statusDescription = value; OnPropertyChanged(nameof(StatusDescription)); } }
+        public string StatusDescription { get => _statusDescription; set => Set(ref _statusDescription, value); }
         private bool _isPredefined;
-        public bool IsPredefined { get { return _isPredefined; } set { _isPredefined = value; OnPropertyChanged(nameof(IsPredefined)); } }
+        public bool IsPredefined { get => _isPredefined; set => Set(ref _isPredefined, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private string _oldStatusType;
-        public string OldStatusType { get { return _oldStatusType; } set { _oldStatusType = value; OnPropertyChanged(nameof(OldStatusType)); } }
+        public string OldStatusType { get => _oldStatusType; set => Set(ref _oldStatusType, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
     }
 
     public partial class ActivityEntity : BaseEntity
     {
         private string _activityName;
-        public string ActivityName { get { return _activityName; } set { _activityName = value; OnPropertyChanged(nameof(ActivityName)); } }
+        public string ActivityName { get => _activityName; set => Set(ref _activityName, value); }
         private string _activityGroupName;
-        public string ActivityGroupName { get { return _activityGroupName; } set { _activityGroupName = value; OnPropertyChanged(nameof(ActivityGroupName)); } }
+        public string ActivityGroupName { get => _activityGroupName; set => Set(ref _activityGroupName, value); }
         private string _activityDescription;
-        public string ActivityDescription { get { return _activityDescription; } set { _activityDescription = value; OnPropertyChanged(nameof(ActivityDescription)); } }
+        public string ActivityDescription { get => _activityDescription; set => Set(ref _activityDescription, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private decimal _salesPipelinePercentage;
-        public decimal SalesPipelinePercentage { get { return _salesPipelinePercentage; } set { _salesPipelinePercentage = value; OnPropertyChanged(nameof(SalesPipelinePercentage)); } }
+        public decimal SalesPipelinePercentage { get => _salesPipelinePercentage; set => Set(ref _salesPipelinePercentage, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
     }
 
     public partial class ActivityGroupEntity : BaseEntity
     {
         private string _activityGroupName;
-        public string ActivityGroupName { get { return _activityGroupName; } set { _activityGroupName = value; OnPropertyChanged(nameof(ActivityGroupName)); } }
+        public string ActivityGroupName { get => _activityGroupName; set => Set(ref _activityGroupName, value); }
         private string _activityGroupDescription;
-        public string ActivityGroupDescription { get { return _activityGroupDescription; } set { _activityGroupDescription = value; OnPropertyChanged(nameof(ActivityGroupDescription)); } }
+        public string ActivityGroupDescription { get => _activityGroupDescription; set => Set(ref _activityGroupDescription, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private bool _isSalesGroup;
-        public bool IsSalesGroup { get { return _isSalesGroup; } set { _isSalesGroup = value; OnPropertyChanged(nameof(IsSalesGroup)); } }
+        public bool IsSalesGroup { get => _isSalesGroup; set => Set(ref _isSalesGroup, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private string _oldGroupName;
-        public string OldGroupName { get { return _oldGroupName; } set { _oldGroupName = value; OnPropertyChanged(nameof(OldGroupName)); } }
+        public string OldGroupName { get => _oldGroupName; set => Set(ref _oldGroupName, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
     }
 
     public partial class ActivityGroupUserEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _activityGroupName;
-        public string ActivityGroupName { get { return _activityGroupName; } set { _activityGroupName = value; OnPropertyChanged(nameof(ActivityGroupName)); } }
+        public string ActivityGroupName { get => _activityGroupName; set => Set(ref _activityGroupName, value); }
     }
 
     public partial class ActivityPriorityEntity : BaseEntity
     {
         private string _priorityType;
-        public string PriorityType { get { return _priorityType; } set { _priorityType = value; OnPropertyChanged(nameof(PriorityType)); } }
+        public string PriorityType { get => _priorityType; set => Set(ref _priorityType, value); }
         private int _priorityGroup;
-        public int PriorityGroup { get { return _priorityGroup; } set { _priorityGroup = value; OnPropertyChanged(nameof(PriorityGroup)); } }
+        public int PriorityGroup { get => _priorityGroup; set => Set(ref _priorityGroup, value); }
         private bool _isPredefined;
-        public bool IsPredefined { get { return _isPredefined; } set { _isPredefined = value; OnPropertyChanged(nameof(IsPredefined)); } }
+        public bool IsPredefined { get => _isPredefined; set => Set(ref _isPredefined, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _priorityDescription;
-        public string PriorityDescription { get { return _priorityDescription; } set { _priorityDescription = value; OnPropertyChanged(nameof(PriorityDescription)); } }
+        public string PriorityDescription { get => _priorityDescription; set => Set(ref _priorityDescription, value); }
         private string _priorityGroupName;
-        public string PriorityGroupName { get { return _priorityGroupName; } set { _priorityGroupName = value; OnPropertyChanged(nameof(PriorityGroupName)); } }
+        public string PriorityGroupName { get => _priorityGroupName; set => Set(ref _priorityGroupName, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private string _oldPriorityType;
-        public string OldPriorityType { get { return _oldPriorityType; } set { _oldPriorityType = value; OnPropertyChanged(nameof(OldPriorityType)); } }
+        public string OldPriorityType { get => _oldPriorityType; set => Set(ref _oldPriorityType, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
     }
 
     public partial class ActivityStatusEntity : BaseEntity
     {
         private string _statusType;
-        public string StatusType { get { return _statusType; } set { _statusType = value; OnPropertyChanged(nameof(StatusType)); } }
+        public string StatusType { get => _statusType; set => Set(ref _statusType, value); }
         private string _statusDescription;
-        public string StatusDescription { get { return _statusDescription; } set { _statusDescription = value; OnPropertyChanged(nameof(StatusDescription)); } }
+        public string StatusDescription { get => _statusDescription; set => Set(ref _statusDescription, value); }
         private int _statusGroup;
-        public int StatusGroup { get { return _statusGroup; } set { _statusGroup = value; OnPropertyChanged(nameof(StatusGroup)); } }
+        public int StatusGroup { get => _statusGroup; set => Set(ref _statusGroup, value); }
         private bool _isPredefined;
-        public bool IsPredefined { get { return _isPredefined; } set { _isPredefined = value; OnPropertyChanged(nameof(IsPredefined)); } }
+        public bool IsPredefined { get => _isPredefined; set => Set(ref _isPredefined, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private string _oldStatusType;
-        public string OldStatusType { get { return _oldStatusType; } set { _oldStatusType = value; OnPropertyChanged(nameof(OldStatusType)); } }
+        public string OldStatusType { get => _oldStatusType; set => Set(ref _oldStatusType, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
     }
 
     public partial class AddressEntity : BaseEntity
@@ -482,663 +482,663 @@ namespace Palladium.Entities
     public partial class ApprovalsNotificationsEntity : BaseEntity
     {
         private string _notificationEMAIL;
-        public string NotificationEMAIL { get { return _notificationEMAIL; } set { _notificationEMAIL = value; OnPropertyChanged(nameof(NotificationEMAIL)); } }
+        public string NotificationEMAIL { get => _notificationEMAIL; set => Set(ref _notificationEMAIL, value); }
         private string _notificationSMS;
-        public string NotificationSMS { get { return _notificationSMS; } set { _notificationSMS = value; OnPropertyChanged(nameof(NotificationSMS)); } }
+        public string NotificationSMS { get => _notificationSMS; set => Set(ref _notificationSMS, value); }
         private string _approverType;
-        public string ApproverType { get { return _approverType; } set { _approverType = value; OnPropertyChanged(nameof(ApproverType)); } }
+        public string ApproverType { get => _approverType; set => Set(ref _approverType, value); }
         private string _notificationType;
-        public string NotificationType { get { return _notificationType; } set { _notificationType = value; OnPropertyChanged(nameof(NotificationType)); } }
+        public string NotificationType { get => _notificationType; set => Set(ref _notificationType, value); }
     }
 
     public partial class AssetEntity : BaseEntity
     {
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private bool _isRevaluationValueActive;
-        public bool IsRevaluationValueActive { get { return _isRevaluationValueActive; } set { _isRevaluationValueActive = value; OnPropertyChanged(nameof(IsRevaluationValueActive)); } }
+        public bool IsRevaluationValueActive { get => _isRevaluationValueActive; set => Set(ref _isRevaluationValueActive, value); }
         private string _assetDesc;
-        public string AssetDesc { get { return _assetDesc; } set { _assetDesc = value; OnPropertyChanged(nameof(AssetDesc)); } }
+        public string AssetDesc { get => _assetDesc; set => Set(ref _assetDesc, value); }
         private decimal _depreciableValue;
-        public decimal DepreciableValue { get { return _depreciableValue; } set { _depreciableValue = value; OnPropertyChanged(nameof(DepreciableValue)); } }
+        public decimal DepreciableValue { get => _depreciableValue; set => Set(ref _depreciableValue, value); }
         private DateTime _disposalDate;
-        public DateTime DisposalDate { get { return _disposalDate; } set { _disposalDate = value; OnPropertyChanged(nameof(DisposalDate)); } }
+        public DateTime DisposalDate { get => _disposalDate; set => Set(ref _disposalDate, value); }
         private string _disposalCode;
-        public string DisposalCode { get { return _disposalCode; } set { _disposalCode = value; OnPropertyChanged(nameof(DisposalCode)); } }
+        public string DisposalCode { get => _disposalCode; set => Set(ref _disposalCode, value); }
         private decimal _openingAccumulatedDepreciation1;
-        public decimal OpeningAccumulatedDepreciation1 { get { return _openingAccumulatedDepreciation1; } set { _openingAccumulatedDepreciation1 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation1)); } }
+        public decimal OpeningAccumulatedDepreciation1 { get => _openingAccumulatedDepreciation1; set => Set(ref _openingAccumulatedDepreciation1, value); }
         private decimal? _profitOrLossOnSale;
-        public decimal? ProfitOrLossOnSale { get { return _profitOrLossOnSale; } set { _profitOrLossOnSale = value; OnPropertyChanged(nameof(ProfitOrLossOnSale)); } }
+        public decimal? ProfitOrLossOnSale { get => _profitOrLossOnSale; set => Set(ref _profitOrLossOnSale, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private decimal _openingAccumulatedDepreciation2;
-        public decimal OpeningAccumulatedDepreciation2 { get { return _openingAccumulatedDepreciation2; } set { _openingAccumulatedDepreciation2 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation2)); } }
+        public decimal OpeningAccumulatedDepreciation2 { get => _openingAccumulatedDepreciation2; set => Set(ref _openingAccumulatedDepreciation2, value); }
         private decimal _openingAccumulatedDepreciation3;
-        public decimal OpeningAccumulatedDepreciation3 { get { return _openingAccumulatedDepreciation3; } set { _openingAccumulatedDepreciation3 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation3)); } }
+        public decimal OpeningAccumulatedDepreciation3 { get => _openingAccumulatedDepreciation3; set => Set(ref _openingAccumulatedDepreciation3, value); }
         private decimal _openingAccumulatedDepreciation4;
-        public decimal OpeningAccumulatedDepreciation4 { get { return _openingAccumulatedDepreciation4; } set { _openingAccumulatedDepreciation4 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation4)); } }
+        public decimal OpeningAccumulatedDepreciation4 { get => _openingAccumulatedDepreciation4; set => Set(ref _openingAccumulatedDepreciation4, value); }
         private decimal _openingAccumulatedDepreciation5;
-        public decimal OpeningAccumulatedDepreciation5 { get { return _openingAccumulatedDepreciation5; } set { _openingAccumulatedDepreciation5 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation5)); } }
+        public decimal OpeningAccumulatedDepreciation5 { get => _openingAccumulatedDepreciation5; set => Set(ref _openingAccumulatedDepreciation5, value); }
         private decimal _purchasePrice;
-        public decimal PurchasePrice { get { return _purchasePrice; } set { _purchasePrice = value; OnPropertyChanged(nameof(PurchasePrice)); } }
+        public decimal PurchasePrice { get => _purchasePrice; set => Set(ref _purchasePrice, value); }
         private string _assetTypeCode;
-        public string AssetTypeCode { get { return _assetTypeCode; } set { _assetTypeCode = value; OnPropertyChanged(nameof(AssetTypeCode)); } }
+        public string AssetTypeCode { get => _assetTypeCode; set => Set(ref _assetTypeCode, value); }
         private decimal _revaluationValue;
-        public decimal RevaluationValue { get { return _revaluationValue; } set { _revaluationValue = value; OnPropertyChanged(nameof(RevaluationValue)); } }
+        public decimal RevaluationValue { get => _revaluationValue; set => Set(ref _revaluationValue, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private decimal _residualValue;
-        public decimal ResidualValue { get { return _residualValue; } set { _residualValue = value; OnPropertyChanged(nameof(ResidualValue)); } }
+        public decimal ResidualValue { get => _residualValue; set => Set(ref _residualValue, value); }
         private decimal _disposalAmount;
-        public decimal DisposalAmount { get { return _disposalAmount; } set { _disposalAmount = value; OnPropertyChanged(nameof(DisposalAmount)); } }
+        public decimal DisposalAmount { get => _disposalAmount; set => Set(ref _disposalAmount, value); }
         private DateTime? _depreciateFrom;
-        public DateTime? DepreciateFrom { get { return _depreciateFrom; } set { _depreciateFrom = value; OnPropertyChanged(nameof(DepreciateFrom)); } }
+        public DateTime? DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
         private string _vendNumber;
-        public string VendNumber { get { return _vendNumber; } set { _vendNumber = value; OnPropertyChanged(nameof(VendNumber)); } }
+        public string VendNumber { get => _vendNumber; set => Set(ref _vendNumber, value); }
         private int _period;
-        public int Period { get { return _period; } set { _period = value; OnPropertyChanged(nameof(Period)); } }
+        public int Period { get => _period; set => Set(ref _period, value); }
         private DateTime? _purchaseDate;
-        public DateTime? PurchaseDate { get { return _purchaseDate; } set { _purchaseDate = value; OnPropertyChanged(nameof(PurchaseDate)); } }
+        public DateTime? PurchaseDate { get => _purchaseDate; set => Set(ref _purchaseDate, value); }
         private bool _isSubAsset;
-        public bool IsSubAsset { get { return _isSubAsset; } set { _isSubAsset = value; OnPropertyChanged(nameof(IsSubAsset)); } }
+        public bool IsSubAsset { get => _isSubAsset; set => Set(ref _isSubAsset, value); }
         private string _depreciationCode1;
-        public string DepreciationCode1 { get { return _depreciationCode1; } set { _depreciationCode1 = value; OnPropertyChanged(nameof(DepreciationCode1)); } }
+        public string DepreciationCode1 { get => _depreciationCode1; set => Set(ref _depreciationCode1, value); }
         private string _depreciationCode2;
-        public string DepreciationCode2 { get { return _depreciationCode2; } set { _depreciationCode2 = value; OnPropertyChanged(nameof(DepreciationCode2)); } }
+        public string DepreciationCode2 { get => _depreciationCode2; set => Set(ref _depreciationCode2, value); }
         private string _depreciationCode3;
-        public string DepreciationCode3 { get { return _depreciationCode3; } set { _depreciationCode3 = value; OnPropertyChanged(nameof(DepreciationCode3)); } }
+        public string DepreciationCode3 { get => _depreciationCode3; set => Set(ref _depreciationCode3, value); }
         private string _depreciationCode4;
-        public string DepreciationCode4 { get { return _depreciationCode4; } set { _depreciationCode4 = value; OnPropertyChanged(nameof(DepreciationCode4)); } }
+        public string DepreciationCode4 { get => _depreciationCode4; set => Set(ref _depreciationCode4, value); }
         private string _depreciationCode5;
-        public string DepreciationCode5 { get { return _depreciationCode5; } set { _depreciationCode5 = value; OnPropertyChanged(nameof(DepreciationCode5)); } }
+        public string DepreciationCode5 { get => _depreciationCode5; set => Set(ref _depreciationCode5, value); }
         private string _projNumber;
-        public string ProjNumber { get { return _projNumber; } set { _projNumber = value; OnPropertyChanged(nameof(ProjNumber)); } }
+        public string ProjNumber { get => _projNumber; set => Set(ref _projNumber, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _tagNumber;
-        public string TagNumber { get { return _tagNumber; } set { _tagNumber = value; OnPropertyChanged(nameof(TagNumber)); } }
+        public string TagNumber { get => _tagNumber; set => Set(ref _tagNumber, value); }
         private string _financeMethod;
-        public string FinanceMethod { get { return _financeMethod; } set { _financeMethod = value; OnPropertyChanged(nameof(FinanceMethod)); } }
+        public string FinanceMethod { get => _financeMethod; set => Set(ref _financeMethod, value); }
         private decimal _intRate;
-        public decimal IntRate { get { return _intRate; } set { _intRate = value; OnPropertyChanged(nameof(IntRate)); } }
+        public decimal IntRate { get => _intRate; set => Set(ref _intRate, value); }
         private string _accNumber;
-        public string AccNumber { get { return _accNumber; } set { _accNumber = value; OnPropertyChanged(nameof(AccNumber)); } }
+        public string AccNumber { get => _accNumber; set => Set(ref _accNumber, value); }
         private string _capexOrder;
-        public string CapexOrder { get { return _capexOrder; } set { _capexOrder = value; OnPropertyChanged(nameof(CapexOrder)); } }
+        public string CapexOrder { get => _capexOrder; set => Set(ref _capexOrder, value); }
         private decimal _insuredValue;
-        public decimal InsuredValue { get { return _insuredValue; } set { _insuredValue = value; OnPropertyChanged(nameof(InsuredValue)); } }
+        public decimal InsuredValue { get => _insuredValue; set => Set(ref _insuredValue, value); }
         private decimal _salvageValue;
-        public decimal SalvageValue { get { return _salvageValue; } set { _salvageValue = value; OnPropertyChanged(nameof(SalvageValue)); } }
+        public decimal SalvageValue { get => _salvageValue; set => Set(ref _salvageValue, value); }
         private decimal _replacementValue;
-        public decimal ReplacementValue { get { return _replacementValue; } set { _replacementValue = value; OnPropertyChanged(nameof(ReplacementValue)); } }
+        public decimal ReplacementValue { get => _replacementValue; set => Set(ref _replacementValue, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _barCode;
-        public string BarCode { get { return _barCode; } set { _barCode = value; OnPropertyChanged(nameof(BarCode)); } }
+        public string BarCode { get => _barCode; set => Set(ref _barCode, value); }
         private string _vendorInvoiceNumber;
-        public string VendorInvoiceNumber { get { return _vendorInvoiceNumber; } set { _vendorInvoiceNumber = value; OnPropertyChanged(nameof(VendorInvoiceNumber)); } }
+        public string VendorInvoiceNumber { get => _vendorInvoiceNumber; set => Set(ref _vendorInvoiceNumber, value); }
         private DateTime _lastDeprecationDate;
-        public DateTime LastDeprecationDate { get { return _lastDeprecationDate; } set { _lastDeprecationDate = value; OnPropertyChanged(nameof(LastDeprecationDate)); } }
+        public DateTime LastDeprecationDate { get => _lastDeprecationDate; set => Set(ref _lastDeprecationDate, value); }
         private decimal _remainingValue;
-        public decimal RemainingValue { get { return _remainingValue; } set { _remainingValue = value; OnPropertyChanged(nameof(RemainingValue)); } }
+        public decimal RemainingValue { get => _remainingValue; set => Set(ref _remainingValue, value); }
         private long _jourID;
-        public long JourID { get { return _jourID; } set { _jourID = value; OnPropertyChanged(nameof(JourID)); } }
+        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
     }
 
     public partial class AssetFilesEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private byte[] _files;
-        public byte[] Files { get { return _files; } set { _files = value; OnPropertyChanged(nameof(Files)); } }
+        public byte[] Files { get => _files; set => Set(ref _files, value); }
         private DateTime? _modified;
-        public DateTime? Modified { get { return _modified; } set { _modified = value; OnPropertyChanged(nameof(Modified)); } }
+        public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _enc;
-        public bool Enc { get { return _enc; } set { _enc = value; OnPropertyChanged(nameof(Enc)); } }
+        public bool Enc { get => _enc; set => Set(ref _enc, value); }
     }
 
     public partial class AssetImgEntity : BaseEntity
     {
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private string _imgData;
-        public string imgData { get { return _imgData; } set { _imgData = value; OnPropertyChanged(nameof(imgData)); } }
+        public string imgData { get => _imgData; set => Set(ref _imgData, value); }
         private long _defaultImage;
-        public long DefaultImage { get { return _defaultImage; } set { _defaultImage = value; OnPropertyChanged(nameof(DefaultImage)); } }
+        public long DefaultImage { get => _defaultImage; set => Set(ref _defaultImage, value); }
         private int _image_ID;
-        public int Image_ID { get { return _image_ID; } set { _image_ID = value; OnPropertyChanged(nameof(Image_ID)); } }
+        public int Image_ID { get => _image_ID; set => Set(ref _image_ID, value); }
     }
 
     public partial class AssetLocationEntity : BaseEntity
     {
         private DateTime _transferDate;
-        public DateTime TransferDate { get { return _transferDate; } set { _transferDate = value; OnPropertyChanged(nameof(TransferDate)); } }
+        public DateTime TransferDate { get => _transferDate; set => Set(ref _transferDate, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private string _building;
-        public string Building { get { return _building; } set { _building = value; OnPropertyChanged(nameof(Building)); } }
+        public string Building { get => _building; set => Set(ref _building, value); }
         private long _buildingID;
-        public long BuildingID { get { return _buildingID; } set { _buildingID = value; OnPropertyChanged(nameof(BuildingID)); } }
+        public long BuildingID { get => _buildingID; set => Set(ref _buildingID, value); }
         private string _floors;
-        public string Floors { get { return _floors; } set { _floors = value; OnPropertyChanged(nameof(Floors)); } }
+        public string Floors { get => _floors; set => Set(ref _floors, value); }
         private string _room;
-        public string Room { get { return _room; } set { _room = value; OnPropertyChanged(nameof(Room)); } }
+        public string Room { get => _room; set => Set(ref _room, value); }
         private string _custodian;
-        public string Custodian { get { return _custodian; } set { _custodian = value; OnPropertyChanged(nameof(Custodian)); } }
+        public string Custodian { get => _custodian; set => Set(ref _custodian, value); }
         private string _contactNo;
-        public string ContactNo { get { return _contactNo; } set { _contactNo = value; OnPropertyChanged(nameof(ContactNo)); } }
+        public string ContactNo { get => _contactNo; set => Set(ref _contactNo, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
     }
 
     public partial class AssetRepairEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _vendNumber;
-        public string VendNumber { get { return _vendNumber; } set { _vendNumber = value; OnPropertyChanged(nameof(VendNumber)); } }
+        public string VendNumber { get => _vendNumber; set => Set(ref _vendNumber, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private DateTime _repairDate;
-        public DateTime RepairDate { get { return _repairDate; } set { _repairDate = value; OnPropertyChanged(nameof(RepairDate)); } }
+        public DateTime RepairDate { get => _repairDate; set => Set(ref _repairDate, value); }
         private string _costCode;
-        public string CostCode { get { return _costCode; } set { _costCode = value; OnPropertyChanged(nameof(CostCode)); } }
+        public string CostCode { get => _costCode; set => Set(ref _costCode, value); }
         private string _invPDocID;
-        public string InvPDocID { get { return _invPDocID; } set { _invPDocID = value; OnPropertyChanged(nameof(InvPDocID)); } }
+        public string InvPDocID { get => _invPDocID; set => Set(ref _invPDocID, value); }
         private decimal _cost;
-        public decimal Cost { get { return _cost; } set { _cost = value; OnPropertyChanged(nameof(Cost)); } }
+        public decimal Cost { get => _cost; set => Set(ref _cost, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
 
     public partial class AssetTypeEntity : BaseEntity
     {
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private bool _nBVDisplay1;
-        public bool NBVDisplay1 { get { return _nBVDisplay1; } set { _nBVDisplay1 = value; OnPropertyChanged(nameof(NBVDisplay1)); } }
+        public bool NBVDisplay1 { get => _nBVDisplay1; set => Set(ref _nBVDisplay1, value); }
         private bool _nBVDisplay2;
-        public bool NBVDisplay2 { get { return _nBVDisplay2; } set { _nBVDisplay2 = value; OnPropertyChanged(nameof(NBVDisplay2)); } }
+        public bool NBVDisplay2 { get => _nBVDisplay2; set => Set(ref _nBVDisplay2, value); }
         private bool _nBVDisplay3;
-        public bool NBVDisplay3 { get { return _nBVDisplay3; } set { _nBVDisplay3 = value; OnPropertyChanged(nameof(NBVDisplay3)); } }
+        public bool NBVDisplay3 { get => _nBVDisplay3; set => Set(ref _nBVDisplay3, value); }
         private bool _nBVDisplay4;
-        public bool NBVDisplay4 { get { return _nBVDisplay4; } set { _nBVDisplay4 = value; OnPropertyChanged(nameof(NBVDisplay4)); } }
+        public bool NBVDisplay4 { get => _nBVDisplay4; set => Set(ref _nBVDisplay4, value); }
         private bool _nBVDisplay5;
-        public bool NBVDisplay5 { get { return _nBVDisplay5; } set { _nBVDisplay5 = value; OnPropertyChanged(nameof(NBVDisplay5)); } }
+        public bool NBVDisplay5 { get => _nBVDisplay5; set => Set(ref _nBVDisplay5, value); }
         private string _depreciationCode1;
-        public string DepreciationCode1 { get { return _depreciationCode1; } set { _depreciationCode1 = value; OnPropertyChanged(nameof(DepreciationCode1)); } }
+        public string DepreciationCode1 { get => _depreciationCode1; set => Set(ref _depreciationCode1, value); }
         private string _depreciationCode2;
-        public string DepreciationCode2 { get { return _depreciationCode2; } set { _depreciationCode2 = value; OnPropertyChanged(nameof(DepreciationCode2)); } }
+        public string DepreciationCode2 { get => _depreciationCode2; set => Set(ref _depreciationCode2, value); }
         private string _depreciationCode3;
-        public string DepreciationCode3 { get { return _depreciationCode3; } set { _depreciationCode3 = value; OnPropertyChanged(nameof(DepreciationCode3)); } }
+        public string DepreciationCode3 { get => _depreciationCode3; set => Set(ref _depreciationCode3, value); }
         private string _depreciationCode4;
-        public string DepreciationCode4 { get { return _depreciationCode4; } set { _depreciationCode4 = value; OnPropertyChanged(nameof(DepreciationCode4)); } }
+        public string DepreciationCode4 { get => _depreciationCode4; set => Set(ref _depreciationCode4, value); }
         private string _depreciationCode5;
-        public string DepreciationCode5 { get { return _depreciationCode5; } set { _depreciationCode5 = value; OnPropertyChanged(nameof(DepreciationCode5)); } }
+        public string DepreciationCode5 { get => _depreciationCode5; set => Set(ref _depreciationCode5, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _depAccNo;
-        public string DepAccNo { get { return _depAccNo; } set { _depAccNo = value; OnPropertyChanged(nameof(DepAccNo)); } }
+        public string DepAccNo { get => _depAccNo; set => Set(ref _depAccNo, value); }
         private string _expAccNo;
-        public string ExpAccNo { get { return _expAccNo; } set { _expAccNo = value; OnPropertyChanged(nameof(ExpAccNo)); } }
+        public string ExpAccNo { get => _expAccNo; set => Set(ref _expAccNo, value); }
         private string _assetAccNo;
-        public string AssetAccNo { get { return _assetAccNo; } set { _assetAccNo = value; OnPropertyChanged(nameof(AssetAccNo)); } }
+        public string AssetAccNo { get => _assetAccNo; set => Set(ref _assetAccNo, value); }
         private string _repairAccNo;
-        public string RepairAccNo { get { return _repairAccNo; } set { _repairAccNo = value; OnPropertyChanged(nameof(RepairAccNo)); } }
+        public string RepairAccNo { get => _repairAccNo; set => Set(ref _repairAccNo, value); }
         private string _profitLossOnSaleAccNo;
-        public string ProfitLossOnSaleAccNo { get { return _profitLossOnSaleAccNo; } set { _profitLossOnSaleAccNo = value; OnPropertyChanged(nameof(ProfitLossOnSaleAccNo)); } }
+        public string ProfitLossOnSaleAccNo { get => _profitLossOnSaleAccNo; set => Set(ref _profitLossOnSaleAccNo, value); }
         private bool _updateGLCode1;
-        public bool UpdateGLCode1 { get { return _updateGLCode1; } set { _updateGLCode1 = value; OnPropertyChanged(nameof(UpdateGLCode1)); } }
+        public bool UpdateGLCode1 { get => _updateGLCode1; set => Set(ref _updateGLCode1, value); }
         private bool _updateGLCode2;
-        public bool UpdateGLCode2 { get { return _updateGLCode2; } set { _updateGLCode2 = value; OnPropertyChanged(nameof(UpdateGLCode2)); } }
+        public bool UpdateGLCode2 { get => _updateGLCode2; set => Set(ref _updateGLCode2, value); }
         private bool _updateGLCode3;
-        public bool UpdateGLCode3 { get { return _updateGLCode3; } set { _updateGLCode3 = value; OnPropertyChanged(nameof(UpdateGLCode3)); } }
+        public bool UpdateGLCode3 { get => _updateGLCode3; set => Set(ref _updateGLCode3, value); }
         private bool _updateGLCode4;
-        public bool UpdateGLCode4 { get { return _updateGLCode4; } set { _updateGLCode4 = value; OnPropertyChanged(nameof(UpdateGLCode4)); } }
+        public bool UpdateGLCode4 { get => _updateGLCode4; set => Set(ref _updateGLCode4, value); }
         private bool _updateGLCode5;
-        public bool UpdateGLCode5 { get { return _updateGLCode5; } set { _updateGLCode5 = value; OnPropertyChanged(nameof(UpdateGLCode5)); } }
+        public bool UpdateGLCode5 { get => _updateGLCode5; set => Set(ref _updateGLCode5, value); }
     }
 
     public partial class AssetUpdateSetCustomEntity : BaseEntity
     {
         private string _assetCode;
-        public string assetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(assetCode)); } }
+        public string assetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private DateTime _lastDepreciationDate;
-        public DateTime lastDepreciationDate { get { return _lastDepreciationDate; } set { _lastDepreciationDate = value; OnPropertyChanged(nameof(lastDepreciationDate)); } }
+        public DateTime lastDepreciationDate { get => _lastDepreciationDate; set => Set(ref _lastDepreciationDate, value); }
     }
 
     public partial class AssetUsageEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private decimal _years;
-        public decimal Years { get { return _years; } set { _years = value; OnPropertyChanged(nameof(Years)); } }
+        public decimal Years { get => _years; set => Set(ref _years, value); }
         private string _months;
-        public string Months { get { return _months; } set { _months = value; OnPropertyChanged(nameof(Months)); } }
+        public string Months { get => _months; set => Set(ref _months, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private decimal _fromField;
-        public decimal FromField { get { return _fromField; } set { _fromField = value; OnPropertyChanged(nameof(FromField)); } }
+        public decimal FromField { get => _fromField; set => Set(ref _fromField, value); }
         private decimal _toField;
-        public decimal ToField { get { return _toField; } set { _toField = value; OnPropertyChanged(nameof(ToField)); } }
+        public decimal ToField { get => _toField; set => Set(ref _toField, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
     }
 
     public partial class AssetsEntity : BaseEntity
     {
         private string _depreciationCode1;
-        public string DepreciationCode1 { get { return _depreciationCode1; } set { _depreciationCode1 = value; OnPropertyChanged(nameof(DepreciationCode1)); } }
+        public string DepreciationCode1 { get => _depreciationCode1; set => Set(ref _depreciationCode1, value); }
         private string _depreciationCode2;
-        public string DepreciationCode2 { get { return _depreciationCode2; } set { _depreciationCode2 = value; OnPropertyChanged(nameof(DepreciationCode2)); } }
+        public string DepreciationCode2 { get => _depreciationCode2; set => Set(ref _depreciationCode2, value); }
         private string _depreciationCode3;
-        public string DepreciationCode3 { get { return _depreciationCode3; } set { _depreciationCode3 = value; OnPropertyChanged(nameof(DepreciationCode3)); } }
+        public string DepreciationCode3 { get => _depreciationCode3; set => Set(ref _depreciationCode3, value); }
         private string _depreciationCode4;
-        public string DepreciationCode4 { get { return _depreciationCode4; } set { _depreciationCode4 = value; OnPropertyChanged(nameof(DepreciationCode4)); } }
+        public string DepreciationCode4 { get => _depreciationCode4; set => Set(ref _depreciationCode4, value); }
         private string _depreciationCode5;
-        public string DepreciationCode5 { get { return _depreciationCode5; } set { _depreciationCode5 = value; OnPropertyChanged(nameof(DepreciationCode5)); } }
+        public string DepreciationCode5 { get => _depreciationCode5; set => Set(ref _depreciationCode5, value); }
         private DateTime? _depreciateFrom;
-        public DateTime? DepreciateFrom { get { return _depreciateFrom; } set { _depreciateFrom = value; OnPropertyChanged(nameof(DepreciateFrom)); } }
+        public DateTime? DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
         private decimal _disposalAmount;
-        public decimal DisposalAmount { get { return _disposalAmount; } set { _disposalAmount = value; OnPropertyChanged(nameof(DisposalAmount)); } }
+        public decimal DisposalAmount { get => _disposalAmount; set => Set(ref _disposalAmount, value); }
         private decimal _revaluationValue;
-        public decimal RevaluationValue { get { return _revaluationValue; } set { _revaluationValue = value; OnPropertyChanged(nameof(RevaluationValue)); } }
+        public decimal RevaluationValue { get => _revaluationValue; set => Set(ref _revaluationValue, value); }
         private decimal? _profitOrLossOnSale;
-        public decimal? ProfitOrLossOnSale { get { return _profitOrLossOnSale; } set { _profitOrLossOnSale = value; OnPropertyChanged(nameof(ProfitOrLossOnSale)); } }
+        public decimal? ProfitOrLossOnSale { get => _profitOrLossOnSale; set => Set(ref _profitOrLossOnSale, value); }
         private decimal _openingAccumulatedDepreciation1;
-        public decimal OpeningAccumulatedDepreciation1 { get { return _openingAccumulatedDepreciation1; } set { _openingAccumulatedDepreciation1 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation1)); } }
+        public decimal OpeningAccumulatedDepreciation1 { get => _openingAccumulatedDepreciation1; set => Set(ref _openingAccumulatedDepreciation1, value); }
         private decimal _openingAccumulatedDepreciation2;
-        public decimal OpeningAccumulatedDepreciation2 { get { return _openingAccumulatedDepreciation2; } set { _openingAccumulatedDepreciation2 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation2)); } }
+        public decimal OpeningAccumulatedDepreciation2 { get => _openingAccumulatedDepreciation2; set => Set(ref _openingAccumulatedDepreciation2, value); }
         private decimal _openingAccumulatedDepreciation3;
-        public decimal OpeningAccumulatedDepreciation3 { get { return _openingAccumulatedDepreciation3; } set { _openingAccumulatedDepreciation3 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation3)); } }
+        public decimal OpeningAccumulatedDepreciation3 { get => _openingAccumulatedDepreciation3; set => Set(ref _openingAccumulatedDepreciation3, value); }
         private decimal _openingAccumulatedDepreciation4;
-        public decimal OpeningAccumulatedDepreciation4 { get { return _openingAccumulatedDepreciation4; } set { _openingAccumulatedDepreciation4 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation4)); } }
+        public decimal OpeningAccumulatedDepreciation4 { get => _openingAccumulatedDepreciation4; set => Set(ref _openingAccumulatedDepreciation4, value); }
         private decimal _openingAccumulatedDepreciation5;
-        public decimal OpeningAccumulatedDepreciation5 { get { return _openingAccumulatedDepreciation5; } set { _openingAccumulatedDepreciation5 = value; OnPropertyChanged(nameof(OpeningAccumulatedDepreciation5)); } }
+        public decimal OpeningAccumulatedDepreciation5 { get => _openingAccumulatedDepreciation5; set => Set(ref _openingAccumulatedDepreciation5, value); }
         private bool _isRevaluationValueActive;
-        public bool IsRevaluationValueActive { get { return _isRevaluationValueActive; } set { _isRevaluationValueActive = value; OnPropertyChanged(nameof(IsRevaluationValueActive)); } }
+        public bool IsRevaluationValueActive { get => _isRevaluationValueActive; set => Set(ref _isRevaluationValueActive, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private string _assetTypeCode;
-        public string AssetTypeCode { get { return _assetTypeCode; } set { _assetTypeCode = value; OnPropertyChanged(nameof(AssetTypeCode)); } }
+        public string AssetTypeCode { get => _assetTypeCode; set => Set(ref _assetTypeCode, value); }
     }
 
     public partial class AuthorizationReasonEntity : BaseEntity
     {
         private string _authReasonCode;
-        public string AuthReasonCode { get { return _authReasonCode; } set { _authReasonCode = value; OnPropertyChanged(nameof(AuthReasonCode)); } }
+        public string AuthReasonCode { get => _authReasonCode; set => Set(ref _authReasonCode, value); }
         private string _authReasonDesc;
-        public string AuthReasonDesc { get { return _authReasonDesc; } set { _authReasonDesc = value; OnPropertyChanged(nameof(AuthReasonDesc)); } }
+        public string AuthReasonDesc { get => _authReasonDesc; set => Set(ref _authReasonDesc, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class AuthorizeTrackingEntity : BaseEntity
     {
         private int _docType;
-        public int DocType { get { return _docType; } set { _docType = value; OnPropertyChanged(nameof(DocType)); } }
+        public int DocType { get => _docType; set => Set(ref _docType, value); }
         private string _authUserName;
-        public string AuthUserName { get { return _authUserName; } set { _authUserName = value; OnPropertyChanged(nameof(AuthUserName)); } }
+        public string AuthUserName { get => _authUserName; set => Set(ref _authUserName, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _reasonCode;
-        public string ReasonCode { get { return _reasonCode; } set { _reasonCode = value; OnPropertyChanged(nameof(ReasonCode)); } }
+        public string ReasonCode { get => _reasonCode; set => Set(ref _reasonCode, value); }
         private int _changeType;
-        public int ChangeType { get { return _changeType; } set { _changeType = value; OnPropertyChanged(nameof(ChangeType)); } }
+        public int ChangeType { get => _changeType; set => Set(ref _changeType, value); }
         private bool _isAdjust;
-        public bool IsAdjust { get { return _isAdjust; } set { _isAdjust = value; OnPropertyChanged(nameof(IsAdjust)); } }
+        public bool IsAdjust { get => _isAdjust; set => Set(ref _isAdjust, value); }
         private decimal _overdueValue;
-        public decimal OverdueValue { get { return _overdueValue; } set { _overdueValue = value; OnPropertyChanged(nameof(OverdueValue)); } }
+        public decimal OverdueValue { get => _overdueValue; set => Set(ref _overdueValue, value); }
         private decimal _transactionValue;
-        public decimal TransactionValue { get { return _transactionValue; } set { _transactionValue = value; OnPropertyChanged(nameof(TransactionValue)); } }
+        public decimal TransactionValue { get => _transactionValue; set => Set(ref _transactionValue, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _createdAt;
-        public string CreatedAt { get { return _createdAt; } set { _createdAt = value; OnPropertyChanged(nameof(CreatedAt)); } }
+        public string CreatedAt { get => _createdAt; set => Set(ref _createdAt, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
     }
 
     public partial class AutoCompleteEntity : BaseEntity
     {
         private string _field;
-        public string Field { get { return _field; } set { _field = value; OnPropertyChanged(nameof(Field)); } }
+        public string Field { get => _field; set => Set(ref _field, value); }
         private string _value;
-        public string Value { get { return _value; } set { _value = value; OnPropertyChanged(nameof(Value)); } }
+        public string Value { get => _value; set => Set(ref _value, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
     }
 
     public partial class BackOrderEntity : BaseEntity
     {
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private decimal _sOQuantity;
-        public decimal SOQuantity { get { return _sOQuantity; } set { _sOQuantity = value; OnPropertyChanged(nameof(SOQuantity)); } }
+        public decimal SOQuantity { get => _sOQuantity; set => Set(ref _sOQuantity, value); }
         private decimal _invQuantity;
-        public decimal InvQuantity { get { return _invQuantity; } set { _invQuantity = value; OnPropertyChanged(nameof(InvQuantity)); } }
+        public decimal InvQuantity { get => _invQuantity; set => Set(ref _invQuantity, value); }
     }
 
     public partial class BudgetTargetDisplayEntity : BaseEntity
     {
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
         private decimal _budget;
-        public decimal Budget { get { return _budget; } set { _budget = value; OnPropertyChanged(nameof(Budget)); } }
+        public decimal Budget { get => _budget; set => Set(ref _budget, value); }
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
     }
 
     public partial class BuildingLocationEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _buildingName;
-        public string BuildingName { get { return _buildingName; } set { _buildingName = value; OnPropertyChanged(nameof(BuildingName)); } }
+        public string BuildingName { get => _buildingName; set => Set(ref _buildingName, value); }
         private string _floor;
-        public string Floor { get { return _floor; } set { _floor = value; OnPropertyChanged(nameof(Floor)); } }
+        public string Floor { get => _floor; set => Set(ref _floor, value); }
         private string _room;
-        public string Room { get { return _room; } set { _room = value; OnPropertyChanged(nameof(Room)); } }
+        public string Room { get => _room; set => Set(ref _room, value); }
         private string _fullLocationDisplay;
-        public string FullLocationDisplay { get { return _fullLocationDisplay; } set { _fullLocationDisplay = value; OnPropertyChanged(nameof(FullLocationDisplay)); } }
+        public string FullLocationDisplay { get => _fullLocationDisplay; set => Set(ref _fullLocationDisplay, value); }
     }
 
     public partial class BusinessIntelligenceCubeEntity : BaseEntity
     {
         private string _cubeName;
-        public string CubeName { get { return _cubeName; } set { _cubeName = value; OnPropertyChanged(nameof(CubeName)); } }
+        public string CubeName { get => _cubeName; set => Set(ref _cubeName, value); }
         private string _displayCubeName;
-        public string DisplayCubeName { get { return _displayCubeName; } set { _displayCubeName = value; OnPropertyChanged(nameof(DisplayCubeName)); } }
+        public string DisplayCubeName { get => _displayCubeName; set => Set(ref _displayCubeName, value); }
         private string _viewName;
-        public string ViewName { get { return _viewName; } set { _viewName = value; OnPropertyChanged(nameof(ViewName)); } }
+        public string ViewName { get => _viewName; set => Set(ref _viewName, value); }
         private string _viewDefinition;
-        public string ViewDefinition { get { return _viewDefinition; } set { _viewDefinition = value; OnPropertyChanged(nameof(ViewDefinition)); } }
+        public string ViewDefinition { get => _viewDefinition; set => Set(ref _viewDefinition, value); }
         private bool _isCustomCube;
-        public bool IsCustomCube { get { return _isCustomCube; } set { _isCustomCube = value; OnPropertyChanged(nameof(IsCustomCube)); } }
+        public bool IsCustomCube { get => _isCustomCube; set => Set(ref _isCustomCube, value); }
     }
 
     public partial class BusinessIntelligenceEntity : BaseEntity
     {
         private string _viewName;
-        public string ViewName { get { return _viewName; } set { _viewName = value; OnPropertyChanged(nameof(ViewName)); } }
+        public string ViewName { get => _viewName; set => Set(ref _viewName, value); }
         private bool _customView;
-        public bool CustomView { get { return _customView; } set { _customView = value; OnPropertyChanged(nameof(CustomView)); } }
+        public bool CustomView { get => _customView; set => Set(ref _customView, value); }
         private string _sQLViewName;
-        public string SQLViewName { get { return _sQLViewName; } set { _sQLViewName = value; OnPropertyChanged(nameof(SQLViewName)); } }
+        public string SQLViewName { get => _sQLViewName; set => Set(ref _sQLViewName, value); }
         private string _tag;
-        public string Tag { get { return _tag; } set { _tag = value; OnPropertyChanged(nameof(Tag)); } }
+        public string Tag { get => _tag; set => Set(ref _tag, value); }
         private string _viewDesc;
-        public string ViewDesc { get { return _viewDesc; } set { _viewDesc = value; OnPropertyChanged(nameof(ViewDesc)); } }
+        public string ViewDesc { get => _viewDesc; set => Set(ref _viewDesc, value); }
         private int _imageIndex;
-        public int ImageIndex { get { return _imageIndex; } set { _imageIndex = value; OnPropertyChanged(nameof(ImageIndex)); } }
+        public int ImageIndex { get => _imageIndex; set => Set(ref _imageIndex, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private int _cubeType;
-        public int CubeType { get { return _cubeType; } set { _cubeType = value; OnPropertyChanged(nameof(CubeType)); } }
+        public int CubeType { get => _cubeType; set => Set(ref _cubeType, value); }
         private int _saveType;
-        public int SaveType { get { return _saveType; } set { _saveType = value; OnPropertyChanged(nameof(SaveType)); } }
+        public int SaveType { get => _saveType; set => Set(ref _saveType, value); }
         private bool _isAvailable;
-        public bool IsAvailable { get { return _isAvailable; } set { _isAvailable = value; OnPropertyChanged(nameof(IsAvailable)); } }
+        public bool IsAvailable { get => _isAvailable; set => Set(ref _isAvailable, value); }
         private bool _isMain;
-        public bool IsMain { get { return _isMain; } set { _isMain = value; OnPropertyChanged(nameof(IsMain)); } }
+        public bool IsMain { get => _isMain; set => Set(ref _isMain, value); }
         private string _userCubeList;
-        public string UserCubeList { get { return _userCubeList; } set { _userCubeList = value; OnPropertyChanged(nameof(UserCubeList)); } }
+        public string UserCubeList { get => _userCubeList; set => Set(ref _userCubeList, value); }
         private string _oldViewName;
-        public string OldViewName { get { return _oldViewName; } set { _oldViewName = value; OnPropertyChanged(nameof(OldViewName)); } }
+        public string OldViewName { get => _oldViewName; set => Set(ref _oldViewName, value); }
         private string _srNo;
-        public string SrNo { get { return _srNo; } set { _srNo = value; OnPropertyChanged(nameof(SrNo)); } }
+        public string SrNo { get => _srNo; set => Set(ref _srNo, value); }
     }
 
     public partial class BuyoutCostEntity : BaseEntity
     {
         private int _index;
-        public int Index { get { return _index; } set { _index = value; OnPropertyChanged(nameof(Index)); } }
+        public int Index { get => _index; set => Set(ref _index, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private decimal _cost;
-        public decimal Cost { get { return _cost; } set { _cost = value; OnPropertyChanged(nameof(Cost)); } }
+        public decimal Cost { get => _cost; set => Set(ref _cost, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private decimal _extendedCost;
-        public decimal ExtendedCost { get { return _extendedCost; } set { _extendedCost = value; OnPropertyChanged(nameof(ExtendedCost)); } }
+        public decimal ExtendedCost { get => _extendedCost; set => Set(ref _extendedCost, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _isReturnQty;
-        public bool IsReturnQty { get { return _isReturnQty; } set { _isReturnQty = value; OnPropertyChanged(nameof(IsReturnQty)); } }
+        public bool IsReturnQty { get => _isReturnQty; set => Set(ref _isReturnQty, value); }
         private decimal _unitPrice;
-        public decimal UnitPrice { get { return _unitPrice; } set { _unitPrice = value; OnPropertyChanged(nameof(UnitPrice)); } }
+        public decimal UnitPrice { get => _unitPrice; set => Set(ref _unitPrice, value); }
     }
 
     public partial class CRMActivityActionEntity : BaseEntity
     {
         private string _actionDescription;
-        public string ActionDescription { get { return _actionDescription; } set { _actionDescription = value; OnPropertyChanged(nameof(ActionDescription)); } }
+        public string ActionDescription { get => _actionDescription; set => Set(ref _actionDescription, value); }
         private string _assignTo;
-        public string AssignTo { get { return _assignTo; } set { _assignTo = value; OnPropertyChanged(nameof(AssignTo)); } }
+        public string AssignTo { get => _assignTo; set => Set(ref _assignTo, value); }
         private string _actionType;
-        public string ActionType { get { return _actionType; } set { _actionType = value; OnPropertyChanged(nameof(ActionType)); } }
+        public string ActionType { get => _actionType; set => Set(ref _actionType, value); }
         private ObservableCollection<string> _fileList;
-        public ObservableCollection<string> FileList { get { return _fileList; } set { _fileList = value; OnPropertyChanged(nameof(FileList)); } }
+        public ObservableCollection<string> FileList { get => _fileList; set => Set(ref _fileList, value); }
         private int _activityActionID;
-        public int ActivityActionID { get { return _activityActionID; } set { _activityActionID = value; OnPropertyChanged(nameof(ActivityActionID)); } }
+        public int ActivityActionID { get => _activityActionID; set => Set(ref _activityActionID, value); }
         private long _activityID;
-        public long ActivityID { get { return _activityID; } set { _activityID = value; OnPropertyChanged(nameof(ActivityID)); } }
+        public long ActivityID { get => _activityID; set => Set(ref _activityID, value); }
         private string _actionStatus;
-        public string ActionStatus { get { return _actionStatus; } set { _actionStatus = value; OnPropertyChanged(nameof(ActionStatus)); } }
+        public string ActionStatus { get => _actionStatus; set => Set(ref _actionStatus, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private string _emailId;
-        public string EmailId { get { return _emailId; } set { _emailId = value; OnPropertyChanged(nameof(EmailId)); } }
+        public string EmailId { get => _emailId; set => Set(ref _emailId, value); }
         private int _cRMActionUpdateFlag;
-        public int CRMActionUpdateFlag { get { return _cRMActionUpdateFlag; } set { _cRMActionUpdateFlag = value; OnPropertyChanged(nameof(CRMActionUpdateFlag)); } }
+        public int CRMActionUpdateFlag { get => _cRMActionUpdateFlag; set => Set(ref _cRMActionUpdateFlag, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private string _activityName;
-        public string ActivityName { get { return _activityName; } set { _activityName = value; OnPropertyChanged(nameof(ActivityName)); } }
+        public string ActivityName { get => _activityName; set => Set(ref _activityName, value); }
         private string _signText;
-        public string SignText { get { return _signText; } set { _signText = value; OnPropertyChanged(nameof(SignText)); } }
+        public string SignText { get => _signText; set => Set(ref _signText, value); }
         private DateTime _updateDate;
-        public DateTime UpdateDate { get { return _updateDate; } set { _updateDate = value; OnPropertyChanged(nameof(UpdateDate)); } }
+        public DateTime UpdateDate { get => _updateDate; set => Set(ref _updateDate, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private bool _isOverDue;
-        public bool IsOverDue { get { return _isOverDue; } set { _isOverDue = value; OnPropertyChanged(nameof(IsOverDue)); } }
+        public bool IsOverDue { get => _isOverDue; set => Set(ref _isOverDue, value); }
         private string _assignToold;
-        public string AssignToold { get { return _assignToold; } set { _assignToold = value; OnPropertyChanged(nameof(AssignToold)); } }
+        public string AssignToold { get => _assignToold; set => Set(ref _assignToold, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private bool _isActionReopened;
-        public bool IsActionReopened { get { return _isActionReopened; } set { _isActionReopened = value; OnPropertyChanged(nameof(IsActionReopened)); } }
+        public bool IsActionReopened { get => _isActionReopened; set => Set(ref _isActionReopened, value); }
         private bool _isNotifyOnSalesDocuments;
-        public bool IsNotifyOnSalesDocuments { get { return _isNotifyOnSalesDocuments; } set { _isNotifyOnSalesDocuments = value; OnPropertyChanged(nameof(IsNotifyOnSalesDocuments)); } }
+        public bool IsNotifyOnSalesDocuments { get => _isNotifyOnSalesDocuments; set => Set(ref _isNotifyOnSalesDocuments, value); }
         private string _actionReopenedUserName;
-        public string ActionReopenedUserName { get { return _actionReopenedUserName; } set { _actionReopenedUserName = value; OnPropertyChanged(nameof(ActionReopenedUserName)); } }
+        public string ActionReopenedUserName { get => _actionReopenedUserName; set => Set(ref _actionReopenedUserName, value); }
         private bool _isCalendar;
-        public bool IsCalendar { get { return _isCalendar; } set { _isCalendar = value; OnPropertyChanged(nameof(IsCalendar)); } }
+        public bool IsCalendar { get => _isCalendar; set => Set(ref _isCalendar, value); }
         private DateTime _startTime;
-        public DateTime StartTime { get { return _startTime; } set { _startTime = value; OnPropertyChanged(nameof(StartTime)); } }
+        public DateTime StartTime { get => _startTime; set => Set(ref _startTime, value); }
         private DateTime _endTime;
-        public DateTime EndTime { get { return _endTime; } set { _endTime = value; OnPropertyChanged(nameof(EndTime)); } }
+        public DateTime EndTime { get => _endTime; set => Set(ref _endTime, value); }
         private string _activityGroupName;
-        public string ActivityGroupName { get { return _activityGroupName; } set { _activityGroupName = value; OnPropertyChanged(nameof(ActivityGroupName)); } }
+        public string ActivityGroupName { get => _activityGroupName; set => Set(ref _activityGroupName, value); }
     }
 
     public partial class CRMActivityEntity : BaseEntity
     {
         private long _activityID;
-        public long ActivityID { get { return _activityID; } set { _activityID = value; OnPropertyChanged(nameof(ActivityID)); } }
+        public long ActivityID { get => _activityID; set => Set(ref _activityID, value); }
         private string _activityName;
-        public string ActivityName { get { return _activityName; } set { _activityName = value; OnPropertyChanged(nameof(ActivityName)); } }
+        public string ActivityName { get => _activityName; set => Set(ref _activityName, value); }
         private string _activityGroupName;
-        public string ActivityGroupName { get { return _activityGroupName; } set { _activityGroupName = value; OnPropertyChanged(nameof(ActivityGroupName)); } }
+        public string ActivityGroupName { get => _activityGroupName; set => Set(ref _activityGroupName, value); }
         private string _activityCreatedUser;
-        public string ActivityCreatedUser { get { return _activityCreatedUser; } set { _activityCreatedUser = value; OnPropertyChanged(nameof(ActivityCreatedUser)); } }
+        public string ActivityCreatedUser { get => _activityCreatedUser; set => Set(ref _activityCreatedUser, value); }
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _activityStatus;
-        public string ActivityStatus { get { return _activityStatus; } set { _activityStatus = value; OnPropertyChanged(nameof(ActivityStatus)); } }
+        public string ActivityStatus { get => _activityStatus; set => Set(ref _activityStatus, value); }
         private DateTime _activityDueDate;
-        public DateTime ActivityDueDate { get { return _activityDueDate; } set { _activityDueDate = value; OnPropertyChanged(nameof(ActivityDueDate)); } }
+        public DateTime ActivityDueDate { get => _activityDueDate; set => Set(ref _activityDueDate, value); }
         private string _vendorNumber;
-        public string VendorNumber { get { return _vendorNumber; } set { _vendorNumber = value; OnPropertyChanged(nameof(VendorNumber)); } }
+        public string VendorNumber { get => _vendorNumber; set => Set(ref _vendorNumber, value); }
         private string _inventoryItemNumber;
-        public string InventoryItemNumber { get { return _inventoryItemNumber; } set { _inventoryItemNumber = value; OnPropertyChanged(nameof(InventoryItemNumber)); } }
+        public string InventoryItemNumber { get => _inventoryItemNumber; set => Set(ref _inventoryItemNumber, value); }
         private string _customerContactNo;
-        public string CustomerContactNo { get { return _customerContactNo; } set { _customerContactNo = value; OnPropertyChanged(nameof(CustomerContactNo)); } }
+        public string CustomerContactNo { get => _customerContactNo; set => Set(ref _customerContactNo, value); }
         private string _vendorContactNo;
-        public string VendorContactNo { get { return _vendorContactNo; } set { _vendorContactNo = value; OnPropertyChanged(nameof(VendorContactNo)); } }
+        public string VendorContactNo { get => _vendorContactNo; set => Set(ref _vendorContactNo, value); }
         private bool _isOverDue;
-        public bool IsOverDue { get { return _isOverDue; } set { _isOverDue = value; OnPropertyChanged(nameof(IsOverDue)); } }
+        public bool IsOverDue { get => _isOverDue; set => Set(ref _isOverDue, value); }
         private string _activityDescription;
-        public string ActivityDescription { get { return _activityDescription; } set { _activityDescription = value; OnPropertyChanged(nameof(ActivityDescription)); } }
+        public string ActivityDescription { get => _activityDescription; set => Set(ref _activityDescription, value); }
         private DateTime _activityCreatedDate;
-        public DateTime ActivityCreatedDate { get { return _activityCreatedDate; } set { _activityCreatedDate = value; OnPropertyChanged(nameof(ActivityCreatedDate)); } }
+        public DateTime ActivityCreatedDate { get => _activityCreatedDate; set => Set(ref _activityCreatedDate, value); }
         private double _latitude;
-        public double Latitude { get { return _latitude; } set { _latitude = value; OnPropertyChanged(nameof(Latitude)); } }
+        public double Latitude { get => _latitude; set => Set(ref _latitude, value); }
         private double _longitude;
-        public double Longitude { get { return _longitude; } set { _longitude = value; OnPropertyChanged(nameof(Longitude)); } }
+        public double Longitude { get => _longitude; set => Set(ref _longitude, value); }
         private string _activityPriority;
-        public string ActivityPriority { get { return _activityPriority; } set { _activityPriority = value; OnPropertyChanged(nameof(ActivityPriority)); } }
+        public string ActivityPriority { get => _activityPriority; set => Set(ref _activityPriority, value); }
         private bool _isNotifyOwnerofActions;
-        public bool IsNotifyOwnerofActions { get { return _isNotifyOwnerofActions; } set { _isNotifyOwnerofActions = value; OnPropertyChanged(nameof(IsNotifyOwnerofActions)); } }
+        public bool IsNotifyOwnerofActions { get => _isNotifyOwnerofActions; set => Set(ref _isNotifyOwnerofActions, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private ObservableCollection<string> _fileList;
-        public ObservableCollection<string> FileList { get { return _fileList; } set { _fileList = value; OnPropertyChanged(nameof(FileList)); } }
+        public ObservableCollection<string> FileList { get => _fileList; set => Set(ref _fileList, value); }
         private bool _isNotifyGroupofActivity;
-        public bool IsNotifyGroupofActivity { get { return _isNotifyGroupofActivity; } set { _isNotifyGroupofActivity = value; OnPropertyChanged(nameof(IsNotifyGroupofActivity)); } }
+        public bool IsNotifyGroupofActivity { get => _isNotifyGroupofActivity; set => Set(ref _isNotifyGroupofActivity, value); }
         private ObservableCollection<CRMActivityActionEntity> _cRMActivityActionEntities;
-        public ObservableCollection<CRMActivityActionEntity> CRMActivityActionEntities { get { return _cRMActivityActionEntities; } set { _cRMActivityActionEntities = value; OnPropertyChanged(nameof(CRMActivityActionEntities)); } }
+        public ObservableCollection<CRMActivityActionEntity> CRMActivityActionEntities { get => _cRMActivityActionEntities; set => Set(ref _cRMActivityActionEntities, value); }
         private string _custPhoneNo;
-        public string CustPhoneNo { get { return _custPhoneNo; } set { _custPhoneNo = value; OnPropertyChanged(nameof(CustPhoneNo)); } }
+        public string CustPhoneNo { get => _custPhoneNo; set => Set(ref _custPhoneNo, value); }
         private string _custMobileNo;
-        public string CustMobileNo { get { return _custMobileNo; } set { _custMobileNo = value; OnPropertyChanged(nameof(CustMobileNo)); } }
+        public string CustMobileNo { get => _custMobileNo; set => Set(ref _custMobileNo, value); }
         private string _custEmailId;
-        public string CustEmailId { get { return _custEmailId; } set { _custEmailId = value; OnPropertyChanged(nameof(CustEmailId)); } }
+        public string CustEmailId { get => _custEmailId; set => Set(ref _custEmailId, value); }
         private string _custAddress;
-        public string CustAddress { get { return _custAddress; } set { _custAddress = value; OnPropertyChanged(nameof(CustAddress)); } }
+        public string CustAddress { get => _custAddress; set => Set(ref _custAddress, value); }
         private decimal _salesPipelinePercentage;
-        public decimal SalesPipelinePercentage { get { return _salesPipelinePercentage; } set { _salesPipelinePercentage = value; OnPropertyChanged(nameof(SalesPipelinePercentage)); } }
+        public decimal SalesPipelinePercentage { get => _salesPipelinePercentage; set => Set(ref _salesPipelinePercentage, value); }
         private string _salesPipelineText;
-        public string SalesPipelineText { get { return _salesPipelineText; } set { _salesPipelineText = value; OnPropertyChanged(nameof(SalesPipelineText)); } }
+        public string SalesPipelineText { get => _salesPipelineText; set => Set(ref _salesPipelineText, value); }
         private string _projectNumber;
-        public string ProjectNumber { get { return _projectNumber; } set { _projectNumber = value; OnPropertyChanged(nameof(ProjectNumber)); } }
+        public string ProjectNumber { get => _projectNumber; set => Set(ref _projectNumber, value); }
         private string _transactionNumber;
-        public string TransactionNumber { get { return _transactionNumber; } set { _transactionNumber = value; OnPropertyChanged(nameof(TransactionNumber)); } }
+        public string TransactionNumber { get => _transactionNumber; set => Set(ref _transactionNumber, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private decimal _valueText;
-        public decimal ValueText { get { return _valueText; } set { _valueText = value; OnPropertyChanged(nameof(ValueText)); } }
+        public decimal ValueText { get => _valueText; set => Set(ref _valueText, value); }
         private int _customerProspect;
-        public int CustomerProspect { get { return _customerProspect; } set { _customerProspect = value; OnPropertyChanged(nameof(CustomerProspect)); } }
+        public int CustomerProspect { get => _customerProspect; set => Set(ref _customerProspect, value); }
         private string _prosName;
-        public string ProsName { get { return _prosName; } set { _prosName = value; OnPropertyChanged(nameof(ProsName)); } }
+        public string ProsName { get => _prosName; set => Set(ref _prosName, value); }
         private string _prosCompanyName;
-        public string ProsCompanyName { get { return _prosCompanyName; } set { _prosCompanyName = value; OnPropertyChanged(nameof(ProsCompanyName)); } }
+        public string ProsCompanyName { get => _prosCompanyName; set => Set(ref _prosCompanyName, value); }
         private string _customerDescription;
-        public string CustomerDescription { get { return _customerDescription; } set { _customerDescription = value; OnPropertyChanged(nameof(CustomerDescription)); } }
+        public string CustomerDescription { get => _customerDescription; set => Set(ref _customerDescription, value); }
         private string _vendorDescription;
-        public string VendorDescription { get { return _vendorDescription; } set { _vendorDescription = value; OnPropertyChanged(nameof(VendorDescription)); } }
+        public string VendorDescription { get => _vendorDescription; set => Set(ref _vendorDescription, value); }
         private string _inventoryItemDescription;
-        public string InventoryItemDescription { get { return _inventoryItemDescription; } set { _inventoryItemDescription = value; OnPropertyChanged(nameof(InventoryItemDescription)); } }
+        public string InventoryItemDescription { get => _inventoryItemDescription; set => Set(ref _inventoryItemDescription, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private bool _isNotificationRead;
-        public bool IsNotificationRead { get { return _isNotificationRead; } set { _isNotificationRead = value; OnPropertyChanged(nameof(IsNotificationRead)); } }
+        public bool IsNotificationRead { get => _isNotificationRead; set => Set(ref _isNotificationRead, value); }
         private bool _isSalesGroup;
-        public bool IsSalesGroup { get { return _isSalesGroup; } set { _isSalesGroup = value; OnPropertyChanged(nameof(IsSalesGroup)); } }
+        public bool IsSalesGroup { get => _isSalesGroup; set => Set(ref _isSalesGroup, value); }
         private string _cRMItemTypeOptFieldsEntities;
-        public string CRMItemTypeOptFieldsEntities { get { return _cRMItemTypeOptFieldsEntities; } set { _cRMItemTypeOptFieldsEntities = value; OnPropertyChanged(nameof(CRMItemTypeOptFieldsEntities)); } }
+        public string CRMItemTypeOptFieldsEntities { get => _cRMItemTypeOptFieldsEntities; set => Set(ref _cRMItemTypeOptFieldsEntities, value); }
         private string _notiificationRead;
-        public string NotiificationRead { get { return _notiificationRead; } set { _notiificationRead = value; OnPropertyChanged(nameof(NotiificationRead)); } }
+        public string NotiificationRead { get => _notiificationRead; set => Set(ref _notiificationRead, value); }
         private string _notificationsType;
-        public string NotificationsType { get { return _notificationsType; } set { _notificationsType = value; OnPropertyChanged(nameof(NotificationsType)); } }
+        public string NotificationsType { get => _notificationsType; set => Set(ref _notificationsType, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private string _unAssignedUserCount;
-        public string UnAssignedUserCount { get { return _unAssignedUserCount; } set { _unAssignedUserCount = value; OnPropertyChanged(nameof(UnAssignedUserCount)); } }
+        public string UnAssignedUserCount { get => _unAssignedUserCount; set => Set(ref _unAssignedUserCount, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private DateTime _notificationReadDate;
-        public DateTime NotificationReadDate { get { return _notificationReadDate; } set { _notificationReadDate = value; OnPropertyChanged(nameof(NotificationReadDate)); } }
+        public DateTime NotificationReadDate { get => _notificationReadDate; set => Set(ref _notificationReadDate, value); }
     }
 
     public partial class CRMActivityTaskEntity : BaseEntity
@@ -1148,27 +1148,27 @@ namespace Palladium.Entities
     public partial class CRMCalendarEntity : BaseEntity
     {
         private int _resourceId;
-        public int ResourceId { get { return _resourceId; } set { _resourceId = value; OnPropertyChanged(nameof(ResourceId)); } }
+        public int ResourceId { get => _resourceId; set => Set(ref _resourceId, value); }
         private string _assignTo;
-        public string AssignTo { get { return _assignTo; } set { _assignTo = value; OnPropertyChanged(nameof(AssignTo)); } }
+        public string AssignTo { get => _assignTo; set => Set(ref _assignTo, value); }
     }
 
     public partial class CRMCustomerNoteEntitiy : BaseEntity
     {
         private int _activityActionId;
-        public int ActivityActionId { get { return _activityActionId; } set { _activityActionId = value; OnPropertyChanged(nameof(ActivityActionId)); } }
+        public int ActivityActionId { get => _activityActionId; set => Set(ref _activityActionId, value); }
         private long _activityID;
-        public long ActivityID { get { return _activityID; } set { _activityID = value; OnPropertyChanged(nameof(ActivityID)); } }
+        public long ActivityID { get => _activityID; set => Set(ref _activityID, value); }
         private string _customerNote;
-        public string CustomerNote { get { return _customerNote; } set { _customerNote = value; OnPropertyChanged(nameof(CustomerNote)); } }
+        public string CustomerNote { get => _customerNote; set => Set(ref _customerNote, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _poupModule;
-        public string PoupModule { get { return _poupModule; } set { _poupModule = value; OnPropertyChanged(nameof(PoupModule)); } }
+        public string PoupModule { get => _poupModule; set => Set(ref _poupModule, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private bool _isRead;
-        public bool IsRead { get { return _isRead; } set { _isRead = value; OnPropertyChanged(nameof(IsRead)); } }
+        public bool IsRead { get => _isRead; set => Set(ref _isRead, value); }
     }
 
     public partial class CRMFunnelChartEntity : BaseEntity
@@ -1178,133 +1178,133 @@ namespace Palladium.Entities
     public partial class CRMItemTypeOptFieldsEntity : BaseEntity
     {
         private string _itemList;
-        public string ItemList { get { return _itemList; } set { _itemList = value; OnPropertyChanged(nameof(ItemList)); } }
+        public string ItemList { get => _itemList; set => Set(ref _itemList, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _fieldType;
-        public int FieldType { get { return _fieldType; } set { _fieldType = value; OnPropertyChanged(nameof(FieldType)); } }
+        public int FieldType { get => _fieldType; set => Set(ref _fieldType, value); }
         private ObservableCollection<ItemListEntity> _itemListForComboEntities;
-        public ObservableCollection<ItemListEntity> ItemListForComboEntities { get { return _itemListForComboEntities; } set { _itemListForComboEntities = value; OnPropertyChanged(nameof(ItemListForComboEntities)); } }
+        public ObservableCollection<ItemListEntity> ItemListForComboEntities { get => _itemListForComboEntities; set => Set(ref _itemListForComboEntities, value); }
         private int _fieldId;
-        public int FieldId { get { return _fieldId; } set { _fieldId = value; OnPropertyChanged(nameof(FieldId)); } }
+        public int FieldId { get => _fieldId; set => Set(ref _fieldId, value); }
         private ObservableCollection<ItemListEntity> _itemListForComboEntitiesCopy;
-        public ObservableCollection<ItemListEntity> ItemListForComboEntitiesCopy { get { return _itemListForComboEntitiesCopy; } set { _itemListForComboEntitiesCopy = value; OnPropertyChanged(nameof(ItemListForComboEntitiesCopy)); } }
+        public ObservableCollection<ItemListEntity> ItemListForComboEntitiesCopy { get => _itemListForComboEntitiesCopy; set => Set(ref _itemListForComboEntitiesCopy, value); }
         private bool _isEnabledItemList;
-        public bool IsEnabledItemList { get { return _isEnabledItemList; } set { _isEnabledItemList = value; OnPropertyChanged(nameof(IsEnabledItemList)); } }
+        public bool IsEnabledItemList { get => _isEnabledItemList; set => Set(ref _isEnabledItemList, value); }
         private string _value;
-        public string Value { get { return _value; } set { _value = value; OnPropertyChanged(nameof(Value)); } }
+        public string Value { get => _value; set => Set(ref _value, value); }
         private string _controlGUID;
-        public string ControlGUID { get { return _controlGUID; } set { _controlGUID = value; OnPropertyChanged(nameof(ControlGUID)); } }
+        public string ControlGUID { get => _controlGUID; set => Set(ref _controlGUID, value); }
         private bool _isMandatory;
-        public bool IsMandatory { get { return _isMandatory; } set { _isMandatory = value; OnPropertyChanged(nameof(IsMandatory)); } }
+        public bool IsMandatory { get => _isMandatory; set => Set(ref _isMandatory, value); }
         private int _selectedFieldType;
-        public int SelectedFieldType { get { return _selectedFieldType; } set { _selectedFieldType = value; OnPropertyChanged(nameof(SelectedFieldType)); } }
+        public int SelectedFieldType { get => _selectedFieldType; set => Set(ref _selectedFieldType, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private string _selectedFieldTypeEntity;
-        public string SelectedFieldTypeEntity { get { return _selectedFieldTypeEntity; } set { _selectedFieldTypeEntity = value; OnPropertyChanged(nameof(SelectedFieldTypeEntity)); } }
+        public string SelectedFieldTypeEntity { get => _selectedFieldTypeEntity; set => Set(ref _selectedFieldTypeEntity, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _fieldName;
-        public string FieldName { get { return _fieldName; } set { _fieldName = value; OnPropertyChanged(nameof(FieldName)); } }
+        public string FieldName { get => _fieldName; set => Set(ref _fieldName, value); }
         private string _displayOrder;
-        public string DisplayOrder { get { return _displayOrder; } set { _displayOrder = value; OnPropertyChanged(nameof(DisplayOrder)); } }
+        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private bool _isCustomField;
-        public bool isCustomField { get { return _isCustomField; } set { _isCustomField = value; OnPropertyChanged(nameof(isCustomField)); } }
+        public bool isCustomField { get => _isCustomField; set => Set(ref _isCustomField, value); }
         private bool _isVisibleItemListBtn;
-        public bool IsVisibleItemListBtn { get { return _isVisibleItemListBtn; } set { _isVisibleItemListBtn = value; OnPropertyChanged(nameof(IsVisibleItemListBtn)); } }
+        public bool IsVisibleItemListBtn { get => _isVisibleItemListBtn; set => Set(ref _isVisibleItemListBtn, value); }
         private string _selectedComboItem;
-        public string SelectedComboItem { get { return _selectedComboItem; } set { _selectedComboItem = value; OnPropertyChanged(nameof(SelectedComboItem)); } }
+        public string SelectedComboItem { get => _selectedComboItem; set => Set(ref _selectedComboItem, value); }
         private string _createdBy;
-        public string CreatedBy { get { return _createdBy; } set { _createdBy = value; OnPropertyChanged(nameof(CreatedBy)); } }
+        public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private string _updatedBy;
-        public string UpdatedBy { get { return _updatedBy; } set { _updatedBy = value; OnPropertyChanged(nameof(UpdatedBy)); } }
+        public string UpdatedBy { get => _updatedBy; set => Set(ref _updatedBy, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private int _itemTypeId;
-        public int ItemTypeId { get { return _itemTypeId; } set { _itemTypeId = value; OnPropertyChanged(nameof(ItemTypeId)); } }
+        public int ItemTypeId { get => _itemTypeId; set => Set(ref _itemTypeId, value); }
     }
 
     public partial class CRMNotificationEntiry : BaseEntity
     {
         private bool _isActivateCRMNotification;
-        public bool IsActivateCRMNotification { get { return _isActivateCRMNotification; } set { _isActivateCRMNotification = value; OnPropertyChanged(nameof(IsActivateCRMNotification)); } }
+        public bool IsActivateCRMNotification { get => _isActivateCRMNotification; set => Set(ref _isActivateCRMNotification, value); }
         private string _actionNotification;
-        public string ActionNotification { get { return _actionNotification; } set { _actionNotification = value; OnPropertyChanged(nameof(ActionNotification)); } }
+        public string ActionNotification { get => _actionNotification; set => Set(ref _actionNotification, value); }
         private string _activityNotification;
-        public string ActivityNotification { get { return _activityNotification; } set { _activityNotification = value; OnPropertyChanged(nameof(ActivityNotification)); } }
+        public string ActivityNotification { get => _activityNotification; set => Set(ref _activityNotification, value); }
         private string _actionAssignedNotification;
-        public string ActionAssignedNotification { get { return _actionAssignedNotification; } set { _actionAssignedNotification = value; OnPropertyChanged(nameof(ActionAssignedNotification)); } }
+        public string ActionAssignedNotification { get => _actionAssignedNotification; set => Set(ref _actionAssignedNotification, value); }
         private string _emailActionNotification;
-        public string EmailActionNotification { get { return _emailActionNotification; } set { _emailActionNotification = value; OnPropertyChanged(nameof(EmailActionNotification)); } }
+        public string EmailActionNotification { get => _emailActionNotification; set => Set(ref _emailActionNotification, value); }
     }
 
     public partial class CRMUserEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
     }
 
     public partial class CashData : BaseEntity
     {
         private string _focusedColumn;
-        public string FocusedColumn { get { return _focusedColumn; } set { _focusedColumn = value; OnPropertyChanged(nameof(FocusedColumn)); } }
+        public string FocusedColumn { get => _focusedColumn; set => Set(ref _focusedColumn, value); }
     }
 
     public partial class CenterEntEntity : BaseEntity
     {
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private int _credits;
-        public int Credits { get { return _credits; } set { _credits = value; OnPropertyChanged(nameof(Credits)); } }
+        public int Credits { get => _credits; set => Set(ref _credits, value); }
         private string _debits;
-        public string Debits { get { return _debits; } set { _debits = value; OnPropertyChanged(nameof(Debits)); } }
+        public string Debits { get => _debits; set => Set(ref _debits, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private long _jourID;
-        public long JourID { get { return _jourID; } set { _jourID = value; OnPropertyChanged(nameof(JourID)); } }
+        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
     }
 
     public partial class CenterLineEntity : BaseEntity
     {
         private decimal _percent;
-        public decimal Percent { get { return _percent; } set { _percent = value; OnPropertyChanged(nameof(Percent)); } }
+        public decimal Percent { get => _percent; set => Set(ref _percent, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _centerDesc;
-        public string CenterDesc { get { return _centerDesc; } set { _centerDesc = value; OnPropertyChanged(nameof(CenterDesc)); } }
+        public string CenterDesc { get => _centerDesc; set => Set(ref _centerDesc, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _acctNumber;
-        public string AcctNumber { get { return _acctNumber; } set { _acctNumber = value; OnPropertyChanged(nameof(AcctNumber)); } }
+        public string AcctNumber { get => _acctNumber; set => Set(ref _acctNumber, value); }
         private bool _isEnabled;
-        public bool IsEnabled { get { return _isEnabled; } set { _isEnabled = value; OnPropertyChanged(nameof(IsEnabled)); } }
+        public bool IsEnabled { get => _isEnabled; set => Set(ref _isEnabled, value); }
     }
 
     public partial class CenterLinesEntity : BaseEntity
     {
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _acctNumber;
-        public string AcctNumber { get { return _acctNumber; } set { _acctNumber = value; OnPropertyChanged(nameof(AcctNumber)); } }
+        public string AcctNumber { get => _acctNumber; set => Set(ref _acctNumber, value); }
         private string _accountType;
-        public string AccountType { get { return _accountType; } set { _accountType = value; OnPropertyChanged(nameof(AccountType)); } }
+        public string AccountType { get => _accountType; set => Set(ref _accountType, value); }
         private string _journalLineNo;
-        public string JournalLineNo { get { return _journalLineNo; } set { _journalLineNo = value; OnPropertyChanged(nameof(JournalLineNo)); } }
+        public string JournalLineNo { get => _journalLineNo; set => Set(ref _journalLineNo, value); }
         private string _acctDescription;
-        public string AcctDescription { get { return _acctDescription; } set { _acctDescription = value; OnPropertyChanged(nameof(AcctDescription)); } }
+        public string AcctDescription { get => _acctDescription; set => Set(ref _acctDescription, value); }
         private decimal _revenue;
-        public decimal Revenue { get { return _revenue; } set { _revenue = value; OnPropertyChanged(nameof(Revenue)); } }
+        public decimal Revenue { get => _revenue; set => Set(ref _revenue, value); }
         private decimal _expense;
-        public decimal Expense { get { return _expense; } set { _expense = value; OnPropertyChanged(nameof(Expense)); } }
+        public decimal Expense { get => _expense; set => Set(ref _expense, value); }
         private decimal _asset;
-        public decimal Asset { get { return _asset; } set { _asset = value; OnPropertyChanged(nameof(Asset)); } }
+        public decimal Asset { get => _asset; set => Set(ref _asset, value); }
     }
 
     public partial class CenterPickCustomEntity : BaseEntity
@@ -1314,35 +1314,35 @@ namespace Palladium.Entities
     public partial class CenterPickerTreeViewDataEntity : BaseEntity
     {
         private string _node;
-        public string Node { get { return _node; } set { _node = value; OnPropertyChanged(nameof(Node)); } }
+        public string Node { get => _node; set => Set(ref _node, value); }
         private int _parentID;
-        public int ParentID { get { return _parentID; } set { _parentID = value; OnPropertyChanged(nameof(ParentID)); } }
+        public int ParentID { get => _parentID; set => Set(ref _parentID, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private bool _isTreeForeColor;
-        public bool IsTreeForeColor { get { return _isTreeForeColor; } set { _isTreeForeColor = value; OnPropertyChanged(nameof(IsTreeForeColor)); } }
+        public bool IsTreeForeColor { get => _isTreeForeColor; set => Set(ref _isTreeForeColor, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
     }
 
     public partial class CentersPartialEntity : BaseEntity
     {
         private string _level2;
-        public string Level2 { get { return _level2; } set { _level2 = value; OnPropertyChanged(nameof(Level2)); } }
+        public string Level2 { get => _level2; set => Set(ref _level2, value); }
         private string _level3;
-        public string Level3 { get { return _level3; } set { _level3 = value; OnPropertyChanged(nameof(Level3)); } }
+        public string Level3 { get => _level3; set => Set(ref _level3, value); }
         private string _level4;
-        public string Level4 { get { return _level4; } set { _level4 = value; OnPropertyChanged(nameof(Level4)); } }
+        public string Level4 { get => _level4; set => Set(ref _level4, value); }
         private string _level5;
-        public string Level5 { get { return _level5; } set { _level5 = value; OnPropertyChanged(nameof(Level5)); } }
+        public string Level5 { get => _level5; set => Set(ref _level5, value); }
         private string _level1;
-        public string Level1 { get { return _level1; } set { _level1 = value; OnPropertyChanged(nameof(Level1)); } }
+        public string Level1 { get => _level1; set => Set(ref _level1, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
     }
 
     public partial class CityListEntity : BaseEntity
@@ -1352,545 +1352,545 @@ namespace Palladium.Entities
     public partial class ClearDataDisplayEntity : BaseEntity
     {
         private DateTime _clearOnBefore;
-        public DateTime ClearOnBefore { get { return _clearOnBefore; } set { _clearOnBefore = value; OnPropertyChanged(nameof(ClearOnBefore)); } }
+        public DateTime ClearOnBefore { get => _clearOnBefore; set => Set(ref _clearOnBefore, value); }
         private bool _bankRecon;
-        public bool BankRecon { get { return _bankRecon; } set { _bankRecon = value; OnPropertyChanged(nameof(BankRecon)); } }
+        public bool BankRecon { get => _bankRecon; set => Set(ref _bankRecon, value); }
         private bool _inventoryTracking;
-        public bool InventoryTracking { get { return _inventoryTracking; } set { _inventoryTracking = value; OnPropertyChanged(nameof(InventoryTracking)); } }
+        public bool InventoryTracking { get => _inventoryTracking; set => Set(ref _inventoryTracking, value); }
         private bool _vATDetail;
-        public bool VATDetail { get { return _vATDetail; } set { _vATDetail = value; OnPropertyChanged(nameof(VATDetail)); } }
+        public bool VATDetail { get => _vATDetail; set => Set(ref _vATDetail, value); }
         private bool _paidInvandReceipts;
-        public bool PaidInvandReceipts { get { return _paidInvandReceipts; } set { _paidInvandReceipts = value; OnPropertyChanged(nameof(PaidInvandReceipts)); } }
+        public bool PaidInvandReceipts { get => _paidInvandReceipts; set => Set(ref _paidInvandReceipts, value); }
         private bool _clearedQUSORO;
-        public bool ClearedQUSORO { get { return _clearedQUSORO; } set { _clearedQUSORO = value; OnPropertyChanged(nameof(ClearedQUSORO)); } }
+        public bool ClearedQUSORO { get => _clearedQUSORO; set => Set(ref _clearedQUSORO, value); }
         private bool _paidInvandPayments;
-        public bool PaidInvandPayments { get { return _paidInvandPayments; } set { _paidInvandPayments = value; OnPropertyChanged(nameof(PaidInvandPayments)); } }
+        public bool PaidInvandPayments { get => _paidInvandPayments; set => Set(ref _paidInvandPayments, value); }
         private bool _clearedPO;
-        public bool ClearedPO { get { return _clearedPO; } set { _clearedPO = value; OnPropertyChanged(nameof(ClearedPO)); } }
+        public bool ClearedPO { get => _clearedPO; set => Set(ref _clearedPO, value); }
         private bool _custWithoutSales;
-        public bool CustWithoutSales { get { return _custWithoutSales; } set { _custWithoutSales = value; OnPropertyChanged(nameof(CustWithoutSales)); } }
+        public bool CustWithoutSales { get => _custWithoutSales; set => Set(ref _custWithoutSales, value); }
         private bool _invAdj;
-        public bool InvAdj { get { return _invAdj; } set { _invAdj = value; OnPropertyChanged(nameof(InvAdj)); } }
+        public bool InvAdj { get => _invAdj; set => Set(ref _invAdj, value); }
         private bool _invAsm;
-        public bool InvAsm { get { return _invAsm; } set { _invAsm = value; OnPropertyChanged(nameof(InvAsm)); } }
+        public bool InvAsm { get => _invAsm; set => Set(ref _invAsm, value); }
         private bool _invTrf;
-        public bool InvTrf { get { return _invTrf; } set { _invTrf = value; OnPropertyChanged(nameof(InvTrf)); } }
+        public bool InvTrf { get => _invTrf; set => Set(ref _invTrf, value); }
         private bool _itemsWithoutSales;
-        public bool ItemsWithoutSales { get { return _itemsWithoutSales; } set { _itemsWithoutSales = value; OnPropertyChanged(nameof(ItemsWithoutSales)); } }
+        public bool ItemsWithoutSales { get => _itemsWithoutSales; set => Set(ref _itemsWithoutSales, value); }
         private bool _depositSlips;
-        public bool DepositSlips { get { return _depositSlips; } set { _depositSlips = value; OnPropertyChanged(nameof(DepositSlips)); } }
+        public bool DepositSlips { get => _depositSlips; set => Set(ref _depositSlips, value); }
         private bool _jEDocuments;
-        public bool JEDocuments { get { return _jEDocuments; } set { _jEDocuments = value; OnPropertyChanged(nameof(JEDocuments)); } }
+        public bool JEDocuments { get => _jEDocuments; set => Set(ref _jEDocuments, value); }
     }
 
     public partial class CoOptEntity : BaseEntity
     {
         private int _gPCalcInvLevel;
-        public int GPCalcInvLevel { get { return _gPCalcInvLevel; } set { _gPCalcInvLevel = value; OnPropertyChanged(nameof(GPCalcInvLevel)); } }
+        public int GPCalcInvLevel { get => _gPCalcInvLevel; set => Set(ref _gPCalcInvLevel, value); }
         private bool _isESDEnabled;
-        public bool IsESDEnabled { get { return _isESDEnabled; } set { _isESDEnabled = value; OnPropertyChanged(nameof(IsESDEnabled)); } }
+        public bool IsESDEnabled { get => _isESDEnabled; set => Set(ref _isESDEnabled, value); }
         private string _eSDCountry;
-        public string ESDCountry { get { return _eSDCountry; } set { _eSDCountry = value; OnPropertyChanged(nameof(ESDCountry)); } }
+        public string ESDCountry { get => _eSDCountry; set => Set(ref _eSDCountry, value); }
         private int _gPCalcLPP;
-        public int GPCalcLPP { get { return _gPCalcLPP; } set { _gPCalcLPP = value; OnPropertyChanged(nameof(GPCalcLPP)); } }
+        public int GPCalcLPP { get => _gPCalcLPP; set => Set(ref _gPCalcLPP, value); }
         private int _depreciationCalculationMethod;
-        public int DepreciationCalculationMethod { get { return _depreciationCalculationMethod; } set { _depreciationCalculationMethod = value; OnPropertyChanged(nameof(DepreciationCalculationMethod)); } }
+        public int DepreciationCalculationMethod { get => _depreciationCalculationMethod; set => Set(ref _depreciationCalculationMethod, value); }
         private bool _activateProcessingDocument;
-        public bool ActivateProcessingDocument { get { return _activateProcessingDocument; } set { _activateProcessingDocument = value; OnPropertyChanged(nameof(ActivateProcessingDocument)); } }
+        public bool ActivateProcessingDocument { get => _activateProcessingDocument; set => Set(ref _activateProcessingDocument, value); }
         private bool _isCustStockCodes;
-        public bool IsCustStockCodes { get { return _isCustStockCodes; } set { _isCustStockCodes = value; OnPropertyChanged(nameof(IsCustStockCodes)); } }
+        public bool IsCustStockCodes { get => _isCustStockCodes; set => Set(ref _isCustStockCodes, value); }
         private bool _aRSalesPersonLevel;
-        public bool ARSalesPersonLevel { get { return _aRSalesPersonLevel; } set { _aRSalesPersonLevel = value; OnPropertyChanged(nameof(ARSalesPersonLevel)); } }
+        public bool ARSalesPersonLevel { get => _aRSalesPersonLevel; set => Set(ref _aRSalesPersonLevel, value); }
         private bool _invRec;
-        public bool InvRec { get { return _invRec; } set { _invRec = value; OnPropertyChanged(nameof(InvRec)); } }
+        public bool InvRec { get => _invRec; set => Set(ref _invRec, value); }
         private int _sOUnavailable;
-        public int SOUnavailable { get { return _sOUnavailable; } set { _sOUnavailable = value; OnPropertyChanged(nameof(SOUnavailable)); } }
+        public int SOUnavailable { get => _sOUnavailable; set => Set(ref _sOUnavailable, value); }
         private string _airUsername;
-        public string AirUsername { get { return _airUsername; } set { _airUsername = value; OnPropertyChanged(nameof(AirUsername)); } }
+        public string AirUsername { get => _airUsername; set => Set(ref _airUsername, value); }
         private int _blockOnOverdueORD;
-        public int BlockOnOverdueORD { get { return _blockOnOverdueORD; } set { _blockOnOverdueORD = value; OnPropertyChanged(nameof(BlockOnOverdueORD)); } }
+        public int BlockOnOverdueORD { get => _blockOnOverdueORD; set => Set(ref _blockOnOverdueORD, value); }
         private int _salesPersonReq;
-        public int SalesPersonReq { get { return _salesPersonReq; } set { _salesPersonReq = value; OnPropertyChanged(nameof(SalesPersonReq)); } }
+        public int SalesPersonReq { get => _salesPersonReq; set => Set(ref _salesPersonReq, value); }
         private string _airURL;
-        public string AirURL { get { return _airURL; } set { _airURL = value; OnPropertyChanged(nameof(AirURL)); } }
+        public string AirURL { get => _airURL; set => Set(ref _airURL, value); }
         private string _airAccNo;
-        public string AirAccNo { get { return _airAccNo; } set { _airAccNo = value; OnPropertyChanged(nameof(AirAccNo)); } }
+        public string AirAccNo { get => _airAccNo; set => Set(ref _airAccNo, value); }
         private int _recCodeConvention;
-        public int RecCodeConvention { get { return _recCodeConvention; } set { _recCodeConvention = value; OnPropertyChanged(nameof(RecCodeConvention)); } }
+        public int RecCodeConvention { get => _recCodeConvention; set => Set(ref _recCodeConvention, value); }
         private bool _invSessOnly;
-        public bool InvSessOnly { get { return _invSessOnly; } set { _invSessOnly = value; OnPropertyChanged(nameof(InvSessOnly)); } }
+        public bool InvSessOnly { get => _invSessOnly; set => Set(ref _invSessOnly, value); }
         private int _reqRec;
-        public int ReqRec { get { return _reqRec; } set { _reqRec = value; OnPropertyChanged(nameof(ReqRec)); } }
+        public int ReqRec { get => _reqRec; set => Set(ref _reqRec, value); }
         private decimal _blockOverCreditLimitINV;
-        public decimal BlockOverCreditLimitINV { get { return _blockOverCreditLimitINV; } set { _blockOverCreditLimitINV = value; OnPropertyChanged(nameof(BlockOverCreditLimitINV)); } }
+        public decimal BlockOverCreditLimitINV { get => _blockOverCreditLimitINV; set => Set(ref _blockOverCreditLimitINV, value); }
         private string _airPassword;
-        public string AirPassword { get { return _airPassword; } set { _airPassword = value; OnPropertyChanged(nameof(AirPassword)); } }
+        public string AirPassword { get => _airPassword; set => Set(ref _airPassword, value); }
         private string _airKey;
-        public string AirKey { get { return _airKey; } set { _airKey = value; OnPropertyChanged(nameof(AirKey)); } }
+        public string AirKey { get => _airKey; set => Set(ref _airKey, value); }
         private int _aRDefDept;
-        public int ARDefDept { get { return _aRDefDept; } set { _aRDefDept = value; OnPropertyChanged(nameof(ARDefDept)); } }
+        public int ARDefDept { get => _aRDefDept; set => Set(ref _aRDefDept, value); }
         private int _blockOnOverdueINV;
-        public int BlockOnOverdueINV { get { return _blockOnOverdueINV; } set { _blockOnOverdueINV = value; OnPropertyChanged(nameof(BlockOnOverdueINV)); } }
+        public int BlockOnOverdueINV { get => _blockOnOverdueINV; set => Set(ref _blockOnOverdueINV, value); }
         private bool _aRRequestVAT;
-        public bool ARRequestVAT { get { return _aRRequestVAT; } set { _aRRequestVAT = value; OnPropertyChanged(nameof(ARRequestVAT)); } }
+        public bool ARRequestVAT { get => _aRRequestVAT; set => Set(ref _aRRequestVAT, value); }
         private int _rDepartmentReq;
-        public int RDepartmentReq { get { return _rDepartmentReq; } set { _rDepartmentReq = value; OnPropertyChanged(nameof(RDepartmentReq)); } }
+        public int RDepartmentReq { get => _rDepartmentReq; set => Set(ref _rDepartmentReq, value); }
         private string _aRLaybyPricelist;
-        public string ARLaybyPricelist { get { return _aRLaybyPricelist; } set { _aRLaybyPricelist = value; OnPropertyChanged(nameof(ARLaybyPricelist)); } }
+        public string ARLaybyPricelist { get => _aRLaybyPricelist; set => Set(ref _aRLaybyPricelist, value); }
         private bool _isAllowReceiptOnSalesOrder;
-        public bool IsAllowReceiptOnSalesOrder { get { return _isAllowReceiptOnSalesOrder; } set { _isAllowReceiptOnSalesOrder = value; OnPropertyChanged(nameof(IsAllowReceiptOnSalesOrder)); } }
+        public bool IsAllowReceiptOnSalesOrder { get => _isAllowReceiptOnSalesOrder; set => Set(ref _isAllowReceiptOnSalesOrder, value); }
         private bool _blockOrigInvReprint;
-        public bool BlockOrigInvReprint { get { return _blockOrigInvReprint; } set { _blockOrigInvReprint = value; OnPropertyChanged(nameof(BlockOrigInvReprint)); } }
+        public bool BlockOrigInvReprint { get => _blockOrigInvReprint; set => Set(ref _blockOrigInvReprint, value); }
         private bool _isLaybyPriceList;
-        public bool IsLaybyPriceList { get { return _isLaybyPriceList; } set { _isLaybyPriceList = value; OnPropertyChanged(nameof(IsLaybyPriceList)); } }
+        public bool IsLaybyPriceList { get => _isLaybyPriceList; set => Set(ref _isLaybyPriceList, value); }
         private bool _pCAllocPerc;
-        public bool PCAllocPerc { get { return _pCAllocPerc; } set { _pCAllocPerc = value; OnPropertyChanged(nameof(PCAllocPerc)); } }
+        public bool PCAllocPerc { get => _pCAllocPerc; set => Set(ref _pCAllocPerc, value); }
         private bool _aRDefSP;
-        public bool ARDefSP { get { return _aRDefSP; } set { _aRDefSP = value; OnPropertyChanged(nameof(ARDefSP)); } }
-        private decimal _aRIncludeOpenOrdersInCreditLimit;
-        public decimal ARIncludeOpenOrdersInCreditLimit { get { return _aRIncludeOpenOrdersInCreditLimit; } set { _aRIncludeOpenOrdersInCreditLimit = value; OnPropertyChanged(nameof(ARIncludeOpenOrdersInCreditLimit)); } }
+        public bool ARDefSP { get => _aRDefSP; set => Set(ref _aRDefSP, value); }
+        private bool _aRIncludeOpenOrdersInCreditLimit;
+        public bool ARIncludeOpenOrdersInCreditLimit { get => _aRIncludeOpenOrdersInCreditLimit; set => Set(ref _aRIncludeOpenOrdersInCreditLimit, value); }
         private decimal _overCreditLimit;
-        public decimal OverCreditLimit { get { return _overCreditLimit; } set { _overCreditLimit = value; OnPropertyChanged(nameof(OverCreditLimit)); } }
+        public decimal OverCreditLimit { get => _overCreditLimit; set => Set(ref _overCreditLimit, value); }
         private int _payCodeConvention;
-        public int PayCodeConvention { get { return _payCodeConvention; } set { _payCodeConvention = value; OnPropertyChanged(nameof(PayCodeConvention)); } }
+        public int PayCodeConvention { get => _payCodeConvention; set => Set(ref _payCodeConvention, value); }
         private string _recCodeConSeg1CharType;
-        public string RecCodeConSeg1CharType { get { return _recCodeConSeg1CharType; } set { _recCodeConSeg1CharType = value; OnPropertyChanged(nameof(RecCodeConSeg1CharType)); } }
+        public string RecCodeConSeg1CharType { get => _recCodeConSeg1CharType; set => Set(ref _recCodeConSeg1CharType, value); }
         private string _recCodeConSeg2CharType;
-        public string RecCodeConSeg2CharType { get { return _recCodeConSeg2CharType; } set { _recCodeConSeg2CharType = value; OnPropertyChanged(nameof(RecCodeConSeg2CharType)); } }
+        public string RecCodeConSeg2CharType { get => _recCodeConSeg2CharType; set => Set(ref _recCodeConSeg2CharType, value); }
         private string _sMTPUser;
-        public string SMTPUser { get { return _sMTPUser; } set { _sMTPUser = value; OnPropertyChanged(nameof(SMTPUser)); } }
+        public string SMTPUser { get => _sMTPUser; set => Set(ref _sMTPUser, value); }
         private string _sMTPPwd;
-        public string SMTPPwd { get { return _sMTPPwd; } set { _sMTPPwd = value; OnPropertyChanged(nameof(SMTPPwd)); } }
+        public string SMTPPwd { get => _sMTPPwd; set => Set(ref _sMTPPwd, value); }
         private int _refReq;
-        public int RefReq { get { return _refReq; } set { _refReq = value; OnPropertyChanged(nameof(RefReq)); } }
+        public int RefReq { get => _refReq; set => Set(ref _refReq, value); }
         private bool _aRSplitPmtOnCOD;
-        public bool ARSplitPmtOnCOD { get { return _aRSplitPmtOnCOD; } set { _aRSplitPmtOnCOD = value; OnPropertyChanged(nameof(ARSplitPmtOnCOD)); } }
+        public bool ARSplitPmtOnCOD { get => _aRSplitPmtOnCOD; set => Set(ref _aRSplitPmtOnCOD, value); }
         private decimal _creditBlockSOLimit;
-        public decimal CreditBlockSOLimit { get { return _creditBlockSOLimit; } set { _creditBlockSOLimit = value; OnPropertyChanged(nameof(CreditBlockSOLimit)); } }
+        public decimal CreditBlockSOLimit { get => _creditBlockSOLimit; set => Set(ref _creditBlockSOLimit, value); }
         private int _recCodeConSeg1CharCount;
-        public int RecCodeConSeg1CharCount { get { return _recCodeConSeg1CharCount; } set { _recCodeConSeg1CharCount = value; OnPropertyChanged(nameof(RecCodeConSeg1CharCount)); } }
+        public int RecCodeConSeg1CharCount { get => _recCodeConSeg1CharCount; set => Set(ref _recCodeConSeg1CharCount, value); }
         private int _recCodeConSeg2CharCount;
-        public int RecCodeConSeg2CharCount { get { return _recCodeConSeg2CharCount; } set { _recCodeConSeg2CharCount = value; OnPropertyChanged(nameof(RecCodeConSeg2CharCount)); } }
+        public int RecCodeConSeg2CharCount { get => _recCodeConSeg2CharCount; set => Set(ref _recCodeConSeg2CharCount, value); }
         private decimal _creditBlockSILimit;
-        public decimal CreditBlockSILimit { get { return _creditBlockSILimit; } set { _creditBlockSILimit = value; OnPropertyChanged(nameof(CreditBlockSILimit)); } }
+        public decimal CreditBlockSILimit { get => _creditBlockSILimit; set => Set(ref _creditBlockSILimit, value); }
         private bool _pCSales;
-        public bool PCSales { get { return _pCSales; } set { _pCSales = value; OnPropertyChanged(nameof(PCSales)); } }
+        public bool PCSales { get => _pCSales; set => Set(ref _pCSales, value); }
         private bool _isCustAttchEmailPassword;
-        public bool IsCustAttchEmailPassword { get { return _isCustAttchEmailPassword; } set { _isCustAttchEmailPassword = value; OnPropertyChanged(nameof(IsCustAttchEmailPassword)); } }
+        public bool IsCustAttchEmailPassword { get => _isCustAttchEmailPassword; set => Set(ref _isCustAttchEmailPassword, value); }
         private bool _autoInvokeDA;
-        public bool AutoInvokeDA { get { return _autoInvokeDA; } set { _autoInvokeDA = value; OnPropertyChanged(nameof(AutoInvokeDA)); } }
+        public bool AutoInvokeDA { get => _autoInvokeDA; set => Set(ref _autoInvokeDA, value); }
         private string _mobileUserDashandTrackingURL;
-        public string MobileUserDashandTrackingURL { get { return _mobileUserDashandTrackingURL; } set { _mobileUserDashandTrackingURL = value; OnPropertyChanged(nameof(MobileUserDashandTrackingURL)); } }
+        public string MobileUserDashandTrackingURL { get => _mobileUserDashandTrackingURL; set => Set(ref _mobileUserDashandTrackingURL, value); }
         private bool _blockOnOverdueORDConvert;
-        public bool BlockOnOverdueORDConvert { get { return _blockOnOverdueORDConvert; } set { _blockOnOverdueORDConvert = value; OnPropertyChanged(nameof(BlockOnOverdueORDConvert)); } }
+        public bool BlockOnOverdueORDConvert { get => _blockOnOverdueORDConvert; set => Set(ref _blockOnOverdueORDConvert, value); }
         private bool _overCreditLimitConvert;
-        public bool OverCreditLimitConvert { get { return _overCreditLimitConvert; } set { _overCreditLimitConvert = value; OnPropertyChanged(nameof(OverCreditLimitConvert)); } }
+        public bool OverCreditLimitConvert { get => _overCreditLimitConvert; set => Set(ref _overCreditLimitConvert, value); }
         private bool _aRClearDocs;
-        public bool ARClearDocs { get { return _aRClearDocs; } set { _aRClearDocs = value; OnPropertyChanged(nameof(ARClearDocs)); } }
+        public bool ARClearDocs { get => _aRClearDocs; set => Set(ref _aRClearDocs, value); }
         private string _autoSMSQu;
-        public string AutoSMSQu { get { return _autoSMSQu; } set { _autoSMSQu = value; OnPropertyChanged(nameof(AutoSMSQu)); } }
+        public string AutoSMSQu { get => _autoSMSQu; set => Set(ref _autoSMSQu, value); }
         private string _autoSMSSO;
-        public string AutoSMSSO { get { return _autoSMSSO; } set { _autoSMSSO = value; OnPropertyChanged(nameof(AutoSMSSO)); } }
+        public string AutoSMSSO { get => _autoSMSSO; set => Set(ref _autoSMSSO, value); }
         private string _autoSMSInv;
-        public string AutoSMSInv { get { return _autoSMSInv; } set { _autoSMSInv = value; OnPropertyChanged(nameof(AutoSMSInv)); } }
+        public string AutoSMSInv { get => _autoSMSInv; set => Set(ref _autoSMSInv, value); }
         private bool _creditRequestActive;
-        public bool CreditRequestActive { get { return _creditRequestActive; } set { _creditRequestActive = value; OnPropertyChanged(nameof(CreditRequestActive)); } }
+        public bool CreditRequestActive { get => _creditRequestActive; set => Set(ref _creditRequestActive, value); }
         private string _payCodeConSeg1CharType;
-        public string PayCodeConSeg1CharType { get { return _payCodeConSeg1CharType; } set { _payCodeConSeg1CharType = value; OnPropertyChanged(nameof(PayCodeConSeg1CharType)); } }
+        public string PayCodeConSeg1CharType { get => _payCodeConSeg1CharType; set => Set(ref _payCodeConSeg1CharType, value); }
         private string _payCodeConSeg2CharType;
-        public string PayCodeConSeg2CharType { get { return _payCodeConSeg2CharType; } set { _payCodeConSeg2CharType = value; OnPropertyChanged(nameof(PayCodeConSeg2CharType)); } }
+        public string PayCodeConSeg2CharType { get => _payCodeConSeg2CharType; set => Set(ref _payCodeConSeg2CharType, value); }
         private decimal _aRMinValueForVAT;
-        public decimal ARMinValueForVAT { get { return _aRMinValueForVAT; } set { _aRMinValueForVAT = value; OnPropertyChanged(nameof(ARMinValueForVAT)); } }
+        public decimal ARMinValueForVAT { get => _aRMinValueForVAT; set => Set(ref _aRMinValueForVAT, value); }
         private string _eRPassword;
-        public string ERPassword { get { return _eRPassword; } set { _eRPassword = value; OnPropertyChanged(nameof(ERPassword)); } }
+        public string ERPassword { get => _eRPassword; set => Set(ref _eRPassword, value); }
         private string _eRServerName;
-        public string ERServerName { get { return _eRServerName; } set { _eRServerName = value; OnPropertyChanged(nameof(ERServerName)); } }
+        public string ERServerName { get => _eRServerName; set => Set(ref _eRServerName, value); }
         private string _eRUsername;
-        public string ERUsername { get { return _eRUsername; } set { _eRUsername = value; OnPropertyChanged(nameof(ERUsername)); } }
+        public string ERUsername { get => _eRUsername; set => Set(ref _eRUsername, value); }
         private string _manPromtekLoc;
-        public string ManPromtekLoc { get { return _manPromtekLoc; } set { _manPromtekLoc = value; OnPropertyChanged(nameof(ManPromtekLoc)); } }
+        public string ManPromtekLoc { get => _manPromtekLoc; set => Set(ref _manPromtekLoc, value); }
         private bool _aRLaybySO;
-        public bool ARLaybySO { get { return _aRLaybySO; } set { _aRLaybySO = value; OnPropertyChanged(nameof(ARLaybySO)); } }
+        public bool ARLaybySO { get => _aRLaybySO; set => Set(ref _aRLaybySO, value); }
         private bool _aRAllowProcessTotal;
-        public bool ARAllowProcessTotal { get { return _aRAllowProcessTotal; } set { _aRAllowProcessTotal = value; OnPropertyChanged(nameof(ARAllowProcessTotal)); } }
+        public bool ARAllowProcessTotal { get => _aRAllowProcessTotal; set => Set(ref _aRAllowProcessTotal, value); }
         private bool _negInv;
-        public bool NegInv { get { return _negInv; } set { _negInv = value; OnPropertyChanged(nameof(NegInv)); } }
+        public bool NegInv { get => _negInv; set => Set(ref _negInv, value); }
         private bool _projSales;
-        public bool ProjSales { get { return _projSales; } set { _projSales = value; OnPropertyChanged(nameof(ProjSales)); } }
+        public bool ProjSales { get => _projSales; set => Set(ref _projSales, value); }
         private decimal _decBlockOverCreditLimitINV;
-        public decimal DecBlockOverCreditLimitINV { get { return _decBlockOverCreditLimitINV; } set { _decBlockOverCreditLimitINV = value; OnPropertyChanged(nameof(DecBlockOverCreditLimitINV)); } }
+        public decimal DecBlockOverCreditLimitINV { get => _decBlockOverCreditLimitINV; set => Set(ref _decBlockOverCreditLimitINV, value); }
         private bool _isAutoSMSQu;
-        public bool IsAutoSMSQu { get { return _isAutoSMSQu; } set { _isAutoSMSQu = value; OnPropertyChanged(nameof(IsAutoSMSQu)); } }
+        public bool IsAutoSMSQu { get => _isAutoSMSQu; set => Set(ref _isAutoSMSQu, value); }
         private bool _isAutoSMSSO;
-        public bool IsAutoSMSSO { get { return _isAutoSMSSO; } set { _isAutoSMSSO = value; OnPropertyChanged(nameof(IsAutoSMSSO)); } }
+        public bool IsAutoSMSSO { get => _isAutoSMSSO; set => Set(ref _isAutoSMSSO, value); }
         private bool _isAutoSMSInv;
-        public bool IsAutoSMSInv { get { return _isAutoSMSInv; } set { _isAutoSMSInv = value; OnPropertyChanged(nameof(IsAutoSMSInv)); } }
+        public bool IsAutoSMSInv { get => _isAutoSMSInv; set => Set(ref _isAutoSMSInv, value); }
         private int _recPeriod2;
-        public int RecPeriod2 { get { return _recPeriod2; } set { _recPeriod2 = value; OnPropertyChanged(nameof(RecPeriod2)); } }
+        public int RecPeriod2 { get => _recPeriod2; set => Set(ref _recPeriod2, value); }
         private decimal _blockOverCreditLimitSO;
-        public decimal BlockOverCreditLimitSO { get { return _blockOverCreditLimitSO; } set { _blockOverCreditLimitSO = value; OnPropertyChanged(nameof(BlockOverCreditLimitSO)); } }
+        public decimal BlockOverCreditLimitSO { get => _blockOverCreditLimitSO; set => Set(ref _blockOverCreditLimitSO, value); }
         private bool _aRDelAdvSO;
-        public bool ARDelAdvSO { get { return _aRDelAdvSO; } set { _aRDelAdvSO = value; OnPropertyChanged(nameof(ARDelAdvSO)); } }
+        public bool ARDelAdvSO { get => _aRDelAdvSO; set => Set(ref _aRDelAdvSO, value); }
         private bool _sendOutlook;
-        public bool SendOutlook { get { return _sendOutlook; } set { _sendOutlook = value; OnPropertyChanged(nameof(SendOutlook)); } }
+        public bool SendOutlook { get => _sendOutlook; set => Set(ref _sendOutlook, value); }
         private string _emailFrom;
-        public string EmailFrom { get { return _emailFrom; } set { _emailFrom = value; OnPropertyChanged(nameof(EmailFrom)); } }
+        public string EmailFrom { get => _emailFrom; set => Set(ref _emailFrom, value); }
         private int _cNReasonReq;
-        public int CNReasonReq { get { return _cNReasonReq; } set { _cNReasonReq = value; OnPropertyChanged(nameof(CNReasonReq)); } }
+        public int CNReasonReq { get => _cNReasonReq; set => Set(ref _cNReasonReq, value); }
         private string _palladiumFTPUserID;
-        public string PalladiumFTPUserID { get { return _palladiumFTPUserID; } set { _palladiumFTPUserID = value; OnPropertyChanged(nameof(PalladiumFTPUserID)); } }
+        public string PalladiumFTPUserID { get => _palladiumFTPUserID; set => Set(ref _palladiumFTPUserID, value); }
         private string _promtekFTPPath;
-        public string PromtekFTPPath { get { return _promtekFTPPath; } set { _promtekFTPPath = value; OnPropertyChanged(nameof(PromtekFTPPath)); } }
+        public string PromtekFTPPath { get => _promtekFTPPath; set => Set(ref _promtekFTPPath, value); }
         private string _promtekFTPUserID;
-        public string PromtekFTPUserID { get { return _promtekFTPUserID; } set { _promtekFTPUserID = value; OnPropertyChanged(nameof(PromtekFTPUserID)); } }
+        public string PromtekFTPUserID { get => _promtekFTPUserID; set => Set(ref _promtekFTPUserID, value); }
         private string _palladiumFTPPath;
-        public string PalladiumFTPPath { get { return _palladiumFTPPath; } set { _palladiumFTPPath = value; OnPropertyChanged(nameof(PalladiumFTPPath)); } }
+        public string PalladiumFTPPath { get => _palladiumFTPPath; set => Set(ref _palladiumFTPPath, value); }
         private string _palladiumFTPPassword;
-        public string PalladiumFTPPassword { get { return _palladiumFTPPassword; } set { _palladiumFTPPassword = value; OnPropertyChanged(nameof(PalladiumFTPPassword)); } }
+        public string PalladiumFTPPassword { get => _palladiumFTPPassword; set => Set(ref _palladiumFTPPassword, value); }
         private string _promtekFTPPassword;
-        public string PromtekFTPPassword { get { return _promtekFTPPassword; } set { _promtekFTPPassword = value; OnPropertyChanged(nameof(PromtekFTPPassword)); } }
+        public string PromtekFTPPassword { get => _promtekFTPPassword; set => Set(ref _promtekFTPPassword, value); }
         private string _vectaFTPPath;
-        public string VectaFTPPath { get { return _vectaFTPPath; } set { _vectaFTPPath = value; OnPropertyChanged(nameof(VectaFTPPath)); } }
+        public string VectaFTPPath { get => _vectaFTPPath; set => Set(ref _vectaFTPPath, value); }
         private string _vectaFTPUserID;
-        public string VectaFTPUserID { get { return _vectaFTPUserID; } set { _vectaFTPUserID = value; OnPropertyChanged(nameof(VectaFTPUserID)); } }
+        public string VectaFTPUserID { get => _vectaFTPUserID; set => Set(ref _vectaFTPUserID, value); }
         private string _vectaFTPPassword;
-        public string VectaFTPPassword { get { return _vectaFTPPassword; } set { _vectaFTPPassword = value; OnPropertyChanged(nameof(VectaFTPPassword)); } }
+        public string VectaFTPPassword { get => _vectaFTPPassword; set => Set(ref _vectaFTPPassword, value); }
         private string _manPromtekBinLoc;
-        public string ManPromtekBinLoc { get { return _manPromtekBinLoc; } set { _manPromtekBinLoc = value; OnPropertyChanged(nameof(ManPromtekBinLoc)); } }
+        public string ManPromtekBinLoc { get => _manPromtekBinLoc; set => Set(ref _manPromtekBinLoc, value); }
         private string _mobisalesActivationPassword;
-        public string MobisalesActivationPassword { get { return _mobisalesActivationPassword; } set { _mobisalesActivationPassword = value; OnPropertyChanged(nameof(MobisalesActivationPassword)); } }
+        public string MobisalesActivationPassword { get => _mobisalesActivationPassword; set => Set(ref _mobisalesActivationPassword, value); }
         private bool _canActiveValidate;
-        public bool CanActiveValidate { get { return _canActiveValidate; } set { _canActiveValidate = value; OnPropertyChanged(nameof(CanActiveValidate)); } }
+        public bool CanActiveValidate { get => _canActiveValidate; set => Set(ref _canActiveValidate, value); }
         private bool _isMobileUserDashandTrackingActive;
-        public bool IsMobileUserDashandTrackingActive { get { return _isMobileUserDashandTrackingActive; } set { _isMobileUserDashandTrackingActive = value; OnPropertyChanged(nameof(IsMobileUserDashandTrackingActive)); } }
+        public bool IsMobileUserDashandTrackingActive { get => _isMobileUserDashandTrackingActive; set => Set(ref _isMobileUserDashandTrackingActive, value); }
         private bool _withholdingTaxAR;
-        public bool WithholdingTaxAR { get { return _withholdingTaxAR; } set { _withholdingTaxAR = value; OnPropertyChanged(nameof(WithholdingTaxAR)); } }
+        public bool WithholdingTaxAR { get => _withholdingTaxAR; set => Set(ref _withholdingTaxAR, value); }
         private int _recPeriod1;
-        public int RecPeriod1 { get { return _recPeriod1; } set { _recPeriod1 = value; OnPropertyChanged(nameof(RecPeriod1)); } }
+        public int RecPeriod1 { get => _recPeriod1; set => Set(ref _recPeriod1, value); }
         private int _recPeriod3;
-        public int RecPeriod3 { get { return _recPeriod3; } set { _recPeriod3 = value; OnPropertyChanged(nameof(RecPeriod3)); } }
+        public int RecPeriod3 { get => _recPeriod3; set => Set(ref _recPeriod3, value); }
         private bool _aRAutoPrintInv;
-        public bool ARAutoPrintInv { get { return _aRAutoPrintInv; } set { _aRAutoPrintInv = value; OnPropertyChanged(nameof(ARAutoPrintInv)); } }
+        public bool ARAutoPrintInv { get => _aRAutoPrintInv; set => Set(ref _aRAutoPrintInv, value); }
         private int _payCodeConSeg1CharCount;
-        public int PayCodeConSeg1CharCount { get { return _payCodeConSeg1CharCount; } set { _payCodeConSeg1CharCount = value; OnPropertyChanged(nameof(PayCodeConSeg1CharCount)); } }
+        public int PayCodeConSeg1CharCount { get => _payCodeConSeg1CharCount; set => Set(ref _payCodeConSeg1CharCount, value); }
         private int _payCodeConSeg2CharCount;
-        public int PayCodeConSeg2CharCount { get { return _payCodeConSeg2CharCount; } set { _payCodeConSeg2CharCount = value; OnPropertyChanged(nameof(PayCodeConSeg2CharCount)); } }
+        public int PayCodeConSeg2CharCount { get => _payCodeConSeg2CharCount; set => Set(ref _payCodeConSeg2CharCount, value); }
         private bool _trackBudgetsonPurchaseRequisitions;
-        public bool TrackBudgetsonPurchaseRequisitions { get { return _trackBudgetsonPurchaseRequisitions; } set { _trackBudgetsonPurchaseRequisitions = value; OnPropertyChanged(nameof(TrackBudgetsonPurchaseRequisitions)); } }
+        public bool TrackBudgetsonPurchaseRequisitions { get => _trackBudgetsonPurchaseRequisitions; set => Set(ref _trackBudgetsonPurchaseRequisitions, value); }
         private int _sMTPPort;
-        public int SMTPPort { get { return _sMTPPort; } set { _sMTPPort = value; OnPropertyChanged(nameof(SMTPPort)); } }
+        public int SMTPPort { get => _sMTPPort; set => Set(ref _sMTPPort, value); }
         private bool _isOAuthEnable;
-        public bool IsOAuthEnable { get { return _isOAuthEnable; } set { _isOAuthEnable = value; OnPropertyChanged(nameof(IsOAuthEnable)); } }
+        public bool IsOAuthEnable { get => _isOAuthEnable; set => Set(ref _isOAuthEnable, value); }
         private string _sMTP;
-        public string SMTP { get { return _sMTP; } set { _sMTP = value; OnPropertyChanged(nameof(SMTP)); } }
+        public string SMTP { get => _sMTP; set => Set(ref _sMTP, value); }
         private bool _sMTPAuth;
-        public bool SMTPAuth { get { return _sMTPAuth; } set { _sMTPAuth = value; OnPropertyChanged(nameof(SMTPAuth)); } }
+        public bool SMTPAuth { get => _sMTPAuth; set => Set(ref _sMTPAuth, value); }
         private string _eRDatabase;
-        public string ERDatabase { get { return _eRDatabase; } set { _eRDatabase = value; OnPropertyChanged(nameof(ERDatabase)); } }
+        public string ERDatabase { get => _eRDatabase; set => Set(ref _eRDatabase, value); }
         private int _intAppPassword;
-        public int IntAppPassword { get { return _intAppPassword; } set { _intAppPassword = value; OnPropertyChanged(nameof(IntAppPassword)); } }
+        public int IntAppPassword { get => _intAppPassword; set => Set(ref _intAppPassword, value); }
         private bool _readReceipt;
-        public bool ReadReceipt { get { return _readReceipt; } set { _readReceipt = value; OnPropertyChanged(nameof(ReadReceipt)); } }
+        public bool ReadReceipt { get => _readReceipt; set => Set(ref _readReceipt, value); }
         private bool _highPriority;
-        public bool HighPriority { get { return _highPriority; } set { _highPriority = value; OnPropertyChanged(nameof(HighPriority)); } }
+        public bool HighPriority { get => _highPriority; set => Set(ref _highPriority, value); }
         private bool _airAllowDocumentCrediting;
-        public bool AirAllowDocumentCrediting { get { return _airAllowDocumentCrediting; } set { _airAllowDocumentCrediting = value; OnPropertyChanged(nameof(AirAllowDocumentCrediting)); } }
+        public bool AirAllowDocumentCrediting { get => _airAllowDocumentCrediting; set => Set(ref _airAllowDocumentCrediting, value); }
         private string _pOSOfflinePeriod;
-        public string POSOfflinePeriod { get { return _pOSOfflinePeriod; } set { _pOSOfflinePeriod = value; OnPropertyChanged(nameof(POSOfflinePeriod)); } }
+        public string POSOfflinePeriod { get => _pOSOfflinePeriod; set => Set(ref _pOSOfflinePeriod, value); }
         private bool _aRReceiptsOnSalesOrder;
-        public bool ARReceiptsOnSalesOrder { get { return _aRReceiptsOnSalesOrder; } set { _aRReceiptsOnSalesOrder = value; OnPropertyChanged(nameof(ARReceiptsOnSalesOrder)); } }
+        public bool ARReceiptsOnSalesOrder { get => _aRReceiptsOnSalesOrder; set => Set(ref _aRReceiptsOnSalesOrder, value); }
         private bool _projDelAdvice;
-        public bool ProjDelAdvice { get { return _projDelAdvice; } set { _projDelAdvice = value; OnPropertyChanged(nameof(ProjDelAdvice)); } }
+        public bool ProjDelAdvice { get => _projDelAdvice; set => Set(ref _projDelAdvice, value); }
         private string _manScaleFolder;
-        public string ManScaleFolder { get { return _manScaleFolder; } set { _manScaleFolder = value; OnPropertyChanged(nameof(ManScaleFolder)); } }
+        public string ManScaleFolder { get => _manScaleFolder; set => Set(ref _manScaleFolder, value); }
         private bool _pOApprovalsEnable;
-        public bool POApprovalsEnable { get { return _pOApprovalsEnable; } set { _pOApprovalsEnable = value; OnPropertyChanged(nameof(POApprovalsEnable)); } }
+        public bool POApprovalsEnable { get => _pOApprovalsEnable; set => Set(ref _pOApprovalsEnable, value); }
         private bool _pOApprovalsDocLimitEnable;
-        public bool POApprovalsDocLimitEnable { get { return _pOApprovalsDocLimitEnable; } set { _pOApprovalsDocLimitEnable = value; OnPropertyChanged(nameof(POApprovalsDocLimitEnable)); } }
+        public bool POApprovalsDocLimitEnable { get => _pOApprovalsDocLimitEnable; set => Set(ref _pOApprovalsDocLimitEnable, value); }
         private bool _pOApprovalsVenLimitEnable;
-        public bool POApprovalsVenLimitEnable { get { return _pOApprovalsVenLimitEnable; } set { _pOApprovalsVenLimitEnable = value; OnPropertyChanged(nameof(POApprovalsVenLimitEnable)); } }
+        public bool POApprovalsVenLimitEnable { get => _pOApprovalsVenLimitEnable; set => Set(ref _pOApprovalsVenLimitEnable, value); }
         private decimal _pODefaultDocLimit;
-        public decimal PODefaultDocLimit { get { return _pODefaultDocLimit; } set { _pODefaultDocLimit = value; OnPropertyChanged(nameof(PODefaultDocLimit)); } }
+        public decimal PODefaultDocLimit { get => _pODefaultDocLimit; set => Set(ref _pODefaultDocLimit, value); }
         private decimal _pODefaultVenLimit;
-        public decimal PODefaultVenLimit { get { return _pODefaultVenLimit; } set { _pODefaultVenLimit = value; OnPropertyChanged(nameof(PODefaultVenLimit)); } }
+        public decimal PODefaultVenLimit { get => _pODefaultVenLimit; set => Set(ref _pODefaultVenLimit, value); }
         private bool _pROApprovalsPO;
-        public bool PROApprovalsPO { get { return _pROApprovalsPO; } set { _pROApprovalsPO = value; OnPropertyChanged(nameof(PROApprovalsPO)); } }
+        public bool PROApprovalsPO { get => _pROApprovalsPO; set => Set(ref _pROApprovalsPO, value); }
         private decimal _warnPurchOverPerc;
-        public decimal WarnPurchOverPerc { get { return _warnPurchOverPerc; } set { _warnPurchOverPerc = value; OnPropertyChanged(nameof(WarnPurchOverPerc)); } }
+        public decimal WarnPurchOverPerc { get => _warnPurchOverPerc; set => Set(ref _warnPurchOverPerc, value); }
         private string _autoLB;
-        public string AutoLB { get { return _autoLB; } set { _autoLB = value; OnPropertyChanged(nameof(AutoLB)); } }
+        public string AutoLB { get => _autoLB; set => Set(ref _autoLB, value); }
         private string _autoSO;
-        public string AutoSO { get { return _autoSO; } set { _autoSO = value; OnPropertyChanged(nameof(AutoSO)); } }
+        public string AutoSO { get => _autoSO; set => Set(ref _autoSO, value); }
         private string _autoINV;
-        public string AutoINV { get { return _autoINV; } set { _autoINV = value; OnPropertyChanged(nameof(AutoINV)); } }
+        public string AutoINV { get => _autoINV; set => Set(ref _autoINV, value); }
         private string _autoQU;
-        public string AutoQU { get { return _autoQU; } set { _autoQU = value; OnPropertyChanged(nameof(AutoQU)); } }
+        public string AutoQU { get => _autoQU; set => Set(ref _autoQU, value); }
         private bool _iRApprovalsEnable;
-        public bool IRApprovalsEnable { get { return _iRApprovalsEnable; } set { _iRApprovalsEnable = value; OnPropertyChanged(nameof(IRApprovalsEnable)); } }
+        public bool IRApprovalsEnable { get => _iRApprovalsEnable; set => Set(ref _iRApprovalsEnable, value); }
         private string _mobileAPIActivationKey;
-        public string MobileAPIActivationKey { get { return _mobileAPIActivationKey; } set { _mobileAPIActivationKey = value; OnPropertyChanged(nameof(MobileAPIActivationKey)); } }
+        public string MobileAPIActivationKey { get => _mobileAPIActivationKey; set => Set(ref _mobileAPIActivationKey, value); }
         private bool _nonIntegrated;
-        public bool NonIntegrated { get { return _nonIntegrated; } set { _nonIntegrated = value; OnPropertyChanged(nameof(NonIntegrated)); } }
+        public bool NonIntegrated { get => _nonIntegrated; set => Set(ref _nonIntegrated, value); }
         private bool _isAllowBin;
-        public bool IsAllowBin { get { return _isAllowBin; } set { _isAllowBin = value; OnPropertyChanged(nameof(IsAllowBin)); } }
+        public bool IsAllowBin { get => _isAllowBin; set => Set(ref _isAllowBin, value); }
         private bool _isVendAttchEmailPassword;
-        public bool IsVendAttchEmailPassword { get { return _isVendAttchEmailPassword; } set { _isVendAttchEmailPassword = value; OnPropertyChanged(nameof(IsVendAttchEmailPassword)); } }
+        public bool IsVendAttchEmailPassword { get => _isVendAttchEmailPassword; set => Set(ref _isVendAttchEmailPassword, value); }
         private int _payPeriod2;
-        public int PayPeriod2 { get { return _payPeriod2; } set { _payPeriod2 = value; OnPropertyChanged(nameof(PayPeriod2)); } }
+        public int PayPeriod2 { get => _payPeriod2; set => Set(ref _payPeriod2, value); }
         private bool _eRDatabaseUpdate;
-        public bool ERDatabaseUpdate { get { return _eRDatabaseUpdate; } set { _eRDatabaseUpdate = value; OnPropertyChanged(nameof(ERDatabaseUpdate)); } }
+        public bool ERDatabaseUpdate { get => _eRDatabaseUpdate; set => Set(ref _eRDatabaseUpdate, value); }
         private bool _isCapexBudgetForDept;
-        public bool IsCapexBudgetForDept { get { return _isCapexBudgetForDept; } set { _isCapexBudgetForDept = value; OnPropertyChanged(nameof(IsCapexBudgetForDept)); } }
+        public bool IsCapexBudgetForDept { get => _isCapexBudgetForDept; set => Set(ref _isCapexBudgetForDept, value); }
         private bool _isManPromtekRead;
-        public bool IsManPromtekRead { get { return _isManPromtekRead; } set { _isManPromtekRead = value; OnPropertyChanged(nameof(IsManPromtekRead)); } }
+        public bool IsManPromtekRead { get => _isManPromtekRead; set => Set(ref _isManPromtekRead, value); }
         private string _compCode;
-        public string CompCode { get { return _compCode; } set { _compCode = value; OnPropertyChanged(nameof(CompCode)); } }
+        public string CompCode { get => _compCode; set => Set(ref _compCode, value); }
         private bool _isVectaRead;
-        public bool IsVectaRead { get { return _isVectaRead; } set { _isVectaRead = value; OnPropertyChanged(nameof(IsVectaRead)); } }
+        public bool IsVectaRead { get => _isVectaRead; set => Set(ref _isVectaRead, value); }
         private string _oAuthAppPassword;
-        public string OAuthAppPassword { get { return _oAuthAppPassword; } set { _oAuthAppPassword = value; OnPropertyChanged(nameof(OAuthAppPassword)); } }
+        public string OAuthAppPassword { get => _oAuthAppPassword; set => Set(ref _oAuthAppPassword, value); }
         private string _oAuthClientID;
-        public string OAuthClientID { get { return _oAuthClientID; } set { _oAuthClientID = value; OnPropertyChanged(nameof(OAuthClientID)); } }
+        public string OAuthClientID { get => _oAuthClientID; set => Set(ref _oAuthClientID, value); }
         private string _oAuthClientSecret;
-        public string OAuthClientSecret { get { return _oAuthClientSecret; } set { _oAuthClientSecret = value; OnPropertyChanged(nameof(OAuthClientSecret)); } }
+        public string OAuthClientSecret { get => _oAuthClientSecret; set => Set(ref _oAuthClientSecret, value); }
         private bool _iRApprovalsDocLimitEnable;
-        public bool IRApprovalsDocLimitEnable { get { return _iRApprovalsDocLimitEnable; } set { _iRApprovalsDocLimitEnable = value; OnPropertyChanged(nameof(IRApprovalsDocLimitEnable)); } }
+        public bool IRApprovalsDocLimitEnable { get => _iRApprovalsDocLimitEnable; set => Set(ref _iRApprovalsDocLimitEnable, value); }
         private bool _iRApprovalsEmpLimitEnable;
-        public bool IRApprovalsEmpLimitEnable { get { return _iRApprovalsEmpLimitEnable; } set { _iRApprovalsEmpLimitEnable = value; OnPropertyChanged(nameof(IRApprovalsEmpLimitEnable)); } }
+        public bool IRApprovalsEmpLimitEnable { get => _iRApprovalsEmpLimitEnable; set => Set(ref _iRApprovalsEmpLimitEnable, value); }
         private bool _isDeliveryAdvice;
-        public bool IsDeliveryAdvice { get { return _isDeliveryAdvice; } set { _isDeliveryAdvice = value; OnPropertyChanged(nameof(IsDeliveryAdvice)); } }
+        public bool IsDeliveryAdvice { get => _isDeliveryAdvice; set => Set(ref _isDeliveryAdvice, value); }
         private bool _sMTPRequireSSL;
-        public bool SMTPRequireSSL { get { return _sMTPRequireSSL; } set { _sMTPRequireSSL = value; OnPropertyChanged(nameof(SMTPRequireSSL)); } }
+        public bool SMTPRequireSSL { get => _sMTPRequireSSL; set => Set(ref _sMTPRequireSSL, value); }
         private string _userTrackingMobisalesKey;
-        public string UserTrackingMobisalesKey { get { return _userTrackingMobisalesKey; } set { _userTrackingMobisalesKey = value; OnPropertyChanged(nameof(UserTrackingMobisalesKey)); } }
+        public string UserTrackingMobisalesKey { get => _userTrackingMobisalesKey; set => Set(ref _userTrackingMobisalesKey, value); }
         private bool _wHAutoAssignPT;
-        public bool WHAutoAssignPT { get { return _wHAutoAssignPT; } set { _wHAutoAssignPT = value; OnPropertyChanged(nameof(WHAutoAssignPT)); } }
+        public bool WHAutoAssignPT { get => _wHAutoAssignPT; set => Set(ref _wHAutoAssignPT, value); }
         private bool _aPToMDaP;
-        public bool APToMDaP { get { return _aPToMDaP; } set { _aPToMDaP = value; OnPropertyChanged(nameof(APToMDaP)); } }
+        public bool APToMDaP { get => _aPToMDaP; set => Set(ref _aPToMDaP, value); }
         private string _wHShipmentsFromSO;
-        public string WHShipmentsFromSO { get { return _wHShipmentsFromSO; } set { _wHShipmentsFromSO = value; OnPropertyChanged(nameof(WHShipmentsFromSO)); } }
+        public string WHShipmentsFromSO { get => _wHShipmentsFromSO; set => Set(ref _wHShipmentsFromSO, value); }
         private bool _requireApprovalCustomerCreation;
-        public bool RequireApprovalCustomerCreation { get { return _requireApprovalCustomerCreation; } set { _requireApprovalCustomerCreation = value; OnPropertyChanged(nameof(RequireApprovalCustomerCreation)); } }
+        public bool RequireApprovalCustomerCreation { get => _requireApprovalCustomerCreation; set => Set(ref _requireApprovalCustomerCreation, value); }
         private bool _invLotsOverUnder;
-        public bool InvLotsOverUnder { get { return _invLotsOverUnder; } set { _invLotsOverUnder = value; OnPropertyChanged(nameof(InvLotsOverUnder)); } }
+        public bool InvLotsOverUnder { get => _invLotsOverUnder; set => Set(ref _invLotsOverUnder, value); }
         private bool _allowPOSOfflinePeriod;
-        public bool AllowPOSOfflinePeriod { get { return _allowPOSOfflinePeriod; } set { _allowPOSOfflinePeriod = value; OnPropertyChanged(nameof(AllowPOSOfflinePeriod)); } }
+        public bool AllowPOSOfflinePeriod { get => _allowPOSOfflinePeriod; set => Set(ref _allowPOSOfflinePeriod, value); }
         private bool _pOSAllowDeposits;
-        public bool POSAllowDeposits { get { return _pOSAllowDeposits; } set { _pOSAllowDeposits = value; OnPropertyChanged(nameof(POSAllowDeposits)); } }
+        public bool POSAllowDeposits { get => _pOSAllowDeposits; set => Set(ref _pOSAllowDeposits, value); }
         private bool _pOSBlockOrigReceiptReprint;
-        public bool POSBlockOrigReceiptReprint { get { return _pOSBlockOrigReceiptReprint; } set { _pOSBlockOrigReceiptReprint = value; OnPropertyChanged(nameof(POSBlockOrigReceiptReprint)); } }
+        public bool POSBlockOrigReceiptReprint { get => _pOSBlockOrigReceiptReprint; set => Set(ref _pOSBlockOrigReceiptReprint, value); }
         private bool _useCredit;
-        public bool UseCredit { get { return _useCredit; } set { _useCredit = value; OnPropertyChanged(nameof(UseCredit)); } }
+        public bool UseCredit { get => _useCredit; set => Set(ref _useCredit, value); }
         private decimal _creditAmt;
-        public decimal CreditAmt { get { return _creditAmt; } set { _creditAmt = value; OnPropertyChanged(nameof(CreditAmt)); } }
+        public decimal CreditAmt { get => _creditAmt; set => Set(ref _creditAmt, value); }
         private decimal _recIntRate;
-        public decimal RecIntRate { get { return _recIntRate; } set { _recIntRate = value; OnPropertyChanged(nameof(RecIntRate)); } }
+        public decimal RecIntRate { get => _recIntRate; set => Set(ref _recIntRate, value); }
         private string _fHQPricelist;
-        public string FHQPricelist { get { return _fHQPricelist; } set { _fHQPricelist = value; OnPropertyChanged(nameof(FHQPricelist)); } }
+        public string FHQPricelist { get => _fHQPricelist; set => Set(ref _fHQPricelist, value); }
         private string _gLAccountSegment;
-        public string GLAccountSegment { get { return _gLAccountSegment; } set { _gLAccountSegment = value; OnPropertyChanged(nameof(GLAccountSegment)); } }
+        public string GLAccountSegment { get => _gLAccountSegment; set => Set(ref _gLAccountSegment, value); }
         private decimal _dimensionFactor;
-        public decimal DimensionFactor { get { return _dimensionFactor; } set { _dimensionFactor = value; OnPropertyChanged(nameof(DimensionFactor)); } }
+        public decimal DimensionFactor { get => _dimensionFactor; set => Set(ref _dimensionFactor, value); }
         private bool _negInvMovingAvg;
-        public bool NegInvMovingAvg { get { return _negInvMovingAvg; } set { _negInvMovingAvg = value; OnPropertyChanged(nameof(NegInvMovingAvg)); } }
-        private string _wHAutoPrintPT;
-        public string WHAutoPrintPT { get { return _wHAutoPrintPT; } set { _wHAutoPrintPT = value; OnPropertyChanged(nameof(WHAutoPrintPT)); } }
-        private string _wHAutoIssuePT;
-        public string WHAutoIssuePT { get { return _wHAutoIssuePT; } set { _wHAutoIssuePT = value; OnPropertyChanged(nameof(WHAutoIssuePT)); } }
+        public bool NegInvMovingAvg { get => _negInvMovingAvg; set => Set(ref _negInvMovingAvg, value); }
+        private bool _wHAutoPrintPT;
+        public bool WHAutoPrintPT { get => _wHAutoPrintPT; set => Set(ref _wHAutoPrintPT, value); }
+        private bool _wHAutoIssuePT;
+        public bool WHAutoIssuePT { get => _wHAutoIssuePT; set => Set(ref _wHAutoIssuePT, value); }
         private bool _manScaleRead;
-        public bool ManScaleRead { get { return _manScaleRead; } set { _manScaleRead = value; OnPropertyChanged(nameof(ManScaleRead)); } }
+        public bool ManScaleRead { get => _manScaleRead; set => Set(ref _manScaleRead, value); }
         private int _pDepartmentReq;
-        public int PDepartmentReq { get { return _pDepartmentReq; } set { _pDepartmentReq = value; OnPropertyChanged(nameof(PDepartmentReq)); } }
+        public int PDepartmentReq { get => _pDepartmentReq; set => Set(ref _pDepartmentReq, value); }
         private int _aPAuthReq;
-        public int APAuthReq { get { return _aPAuthReq; } set { _aPAuthReq = value; OnPropertyChanged(nameof(APAuthReq)); } }
+        public int APAuthReq { get => _aPAuthReq; set => Set(ref _aPAuthReq, value); }
         private int _pOSAuthReq;
-        public int POSAuthReq { get { return _pOSAuthReq; } set { _pOSAuthReq = value; OnPropertyChanged(nameof(POSAuthReq)); } }
+        public int POSAuthReq { get => _pOSAuthReq; set => Set(ref _pOSAuthReq, value); }
         private string _pROApprovalsPR;
-        public string PROApprovalsPR { get { return _pROApprovalsPR; } set { _pROApprovalsPR = value; OnPropertyChanged(nameof(PROApprovalsPR)); } }
+        public string PROApprovalsPR { get => _pROApprovalsPR; set => Set(ref _pROApprovalsPR, value); }
         private bool _warnPurchOver;
-        public bool WarnPurchOver { get { return _warnPurchOver; } set { _warnPurchOver = value; OnPropertyChanged(nameof(WarnPurchOver)); } }
+        public bool WarnPurchOver { get => _warnPurchOver; set => Set(ref _warnPurchOver, value); }
         private bool _sMSAuto;
-        public bool SMSAuto { get { return _sMSAuto; } set { _sMSAuto = value; OnPropertyChanged(nameof(SMSAuto)); } }
+        public bool SMSAuto { get => _sMSAuto; set => Set(ref _sMSAuto, value); }
         private decimal _iRDefaultDocLimit;
-        public decimal IRDefaultDocLimit { get { return _iRDefaultDocLimit; } set { _iRDefaultDocLimit = value; OnPropertyChanged(nameof(IRDefaultDocLimit)); } }
+        public decimal IRDefaultDocLimit { get => _iRDefaultDocLimit; set => Set(ref _iRDefaultDocLimit, value); }
         private decimal _iRDefaultEmpLimit;
-        public decimal IRDefaultEmpLimit { get { return _iRDefaultEmpLimit; } set { _iRDefaultEmpLimit = value; OnPropertyChanged(nameof(IRDefaultEmpLimit)); } }
+        public decimal IRDefaultEmpLimit { get => _iRDefaultEmpLimit; set => Set(ref _iRDefaultEmpLimit, value); }
         private int _intUserTrackingActivate;
-        public int intUserTrackingActivate { get { return _intUserTrackingActivate; } set { _intUserTrackingActivate = value; OnPropertyChanged(nameof(intUserTrackingActivate)); } }
+        public int intUserTrackingActivate { get => _intUserTrackingActivate; set => Set(ref _intUserTrackingActivate, value); }
         private bool _transFuture;
-        public bool TransFuture { get { return _transFuture; } set { _transFuture = value; OnPropertyChanged(nameof(TransFuture)); } }
+        public bool TransFuture { get => _transFuture; set => Set(ref _transFuture, value); }
         private int _gLMode;
-        public int GLMode { get { return _gLMode; } set { _gLMode = value; OnPropertyChanged(nameof(GLMode)); } }
+        public int GLMode { get => _gLMode; set => Set(ref _gLMode, value); }
         private bool _sortInvDesc;
-        public bool SortInvDesc { get { return _sortInvDesc; } set { _sortInvDesc = value; OnPropertyChanged(nameof(SortInvDesc)); } }
+        public bool SortInvDesc { get => _sortInvDesc; set => Set(ref _sortInvDesc, value); }
         private int _spellMode;
-        public int SpellMode { get { return _spellMode; } set { _spellMode = value; OnPropertyChanged(nameof(SpellMode)); } }
-        private int _autoApplyCreditNotes;
-        public int AutoApplyCreditNotes { get { return _autoApplyCreditNotes; } set { _autoApplyCreditNotes = value; OnPropertyChanged(nameof(AutoApplyCreditNotes)); } }
+        public int SpellMode { get => _spellMode; set => Set(ref _spellMode, value); }
+        private bool _autoApplyCreditNotes;
+        public bool AutoApplyCreditNotes { get => _autoApplyCreditNotes; set => Set(ref _autoApplyCreditNotes, value); }
         private bool _itemNumConvActive;
-        public bool ItemNumConvActive { get { return _itemNumConvActive; } set { _itemNumConvActive = value; OnPropertyChanged(nameof(ItemNumConvActive)); } }
+        public bool ItemNumConvActive { get => _itemNumConvActive; set => Set(ref _itemNumConvActive, value); }
         private bool _aRCompoundedInt;
-        public bool ARCompoundedInt { get { return _aRCompoundedInt; } set { _aRCompoundedInt = value; OnPropertyChanged(nameof(ARCompoundedInt)); } }
+        public bool ARCompoundedInt { get => _aRCompoundedInt; set => Set(ref _aRCompoundedInt, value); }
         private int _aRCreateReturn;
-        public int ARCreateReturn { get { return _aRCreateReturn; } set { _aRCreateReturn = value; OnPropertyChanged(nameof(ARCreateReturn)); } }
+        public int ARCreateReturn { get => _aRCreateReturn; set => Set(ref _aRCreateReturn, value); }
         private int _aPCreateReturn;
-        public int APCreateReturn { get { return _aPCreateReturn; } set { _aPCreateReturn = value; OnPropertyChanged(nameof(APCreateReturn)); } }
+        public int APCreateReturn { get => _aPCreateReturn; set => Set(ref _aPCreateReturn, value); }
         private int _reportTimeoutVPN;
-        public int ReportTimeoutVPN { get { return _reportTimeoutVPN; } set { _reportTimeoutVPN = value; OnPropertyChanged(nameof(ReportTimeoutVPN)); } }
+        public int ReportTimeoutVPN { get => _reportTimeoutVPN; set => Set(ref _reportTimeoutVPN, value); }
         private int _reportTimeout;
-        public int ReportTimeout { get { return _reportTimeout; } set { _reportTimeout = value; OnPropertyChanged(nameof(ReportTimeout)); } }
+        public int ReportTimeout { get => _reportTimeout; set => Set(ref _reportTimeout, value); }
         private decimal _manStandardCost;
-        public decimal ManStandardCost { get { return _manStandardCost; } set { _manStandardCost = value; OnPropertyChanged(nameof(ManStandardCost)); } }
+        public decimal ManStandardCost { get => _manStandardCost; set => Set(ref _manStandardCost, value); }
         private string _invserseDisableAirtime;
-        public string InvserseDisableAirtime { get { return _invserseDisableAirtime; } set { _invserseDisableAirtime = value; OnPropertyChanged(nameof(InvserseDisableAirtime)); } }
+        public string InvserseDisableAirtime { get => _invserseDisableAirtime; set => Set(ref _invserseDisableAirtime, value); }
         private bool _isCreditNoteApprovalsActivated;
-        public bool IsCreditNoteApprovalsActivated { get { return _isCreditNoteApprovalsActivated; } set { _isCreditNoteApprovalsActivated = value; OnPropertyChanged(nameof(IsCreditNoteApprovalsActivated)); } }
+        public bool IsCreditNoteApprovalsActivated { get => _isCreditNoteApprovalsActivated; set => Set(ref _isCreditNoteApprovalsActivated, value); }
         private bool _isZeroWorkshopItemInvoiced;
-        public bool IsZeroWorkshopItemInvoiced { get { return _isZeroWorkshopItemInvoiced; } set { _isZeroWorkshopItemInvoiced = value; OnPropertyChanged(nameof(IsZeroWorkshopItemInvoiced)); } }
+        public bool IsZeroWorkshopItemInvoiced { get => _isZeroWorkshopItemInvoiced; set => Set(ref _isZeroWorkshopItemInvoiced, value); }
         private bool _isGeneralLedgerJournalApprovalsActivated;
-        public bool IsGeneralLedgerJournalApprovalsActivated { get { return _isGeneralLedgerJournalApprovalsActivated; } set { _isGeneralLedgerJournalApprovalsActivated = value; OnPropertyChanged(nameof(IsGeneralLedgerJournalApprovalsActivated)); } }
+        public bool IsGeneralLedgerJournalApprovalsActivated { get => _isGeneralLedgerJournalApprovalsActivated; set => Set(ref _isGeneralLedgerJournalApprovalsActivated, value); }
         private string _wHOverPicking;
-        public string WHOverPicking { get { return _wHOverPicking; } set { _wHOverPicking = value; OnPropertyChanged(nameof(WHOverPicking)); } }
+        public string WHOverPicking { get => _wHOverPicking; set => Set(ref _wHOverPicking, value); }
         private int _payPeriod1;
-        public int PayPeriod1 { get { return _payPeriod1; } set { _payPeriod1 = value; OnPropertyChanged(nameof(PayPeriod1)); } }
+        public int PayPeriod1 { get => _payPeriod1; set => Set(ref _payPeriod1, value); }
         private int _payPeriod3;
-        public int PayPeriod3 { get { return _payPeriod3; } set { _payPeriod3 = value; OnPropertyChanged(nameof(PayPeriod3)); } }
+        public int PayPeriod3 { get => _payPeriod3; set => Set(ref _payPeriod3, value); }
         private string _capexBudget;
-        public string CapexBudget { get { return _capexBudget; } set { _capexBudget = value; OnPropertyChanged(nameof(CapexBudget)); } }
+        public string CapexBudget { get => _capexBudget; set => Set(ref _capexBudget, value); }
         private string _capexDeptBudget;
-        public string CapexDeptBudget { get { return _capexDeptBudget; } set { _capexDeptBudget = value; OnPropertyChanged(nameof(CapexDeptBudget)); } }
+        public string CapexDeptBudget { get => _capexDeptBudget; set => Set(ref _capexDeptBudget, value); }
         private string _dAAccrualProcessing;
-        public string DAAccrualProcessing { get { return _dAAccrualProcessing; } set { _dAAccrualProcessing = value; OnPropertyChanged(nameof(DAAccrualProcessing)); } }
+        public string DAAccrualProcessing { get => _dAAccrualProcessing; set => Set(ref _dAAccrualProcessing, value); }
         private string _aRConfirmDelDtOnSaleDoc;
-        public string ARConfirmDelDtOnSaleDoc { get { return _aRConfirmDelDtOnSaleDoc; } set { _aRConfirmDelDtOnSaleDoc = value; OnPropertyChanged(nameof(ARConfirmDelDtOnSaleDoc)); } }
+        public string ARConfirmDelDtOnSaleDoc { get => _aRConfirmDelDtOnSaleDoc; set => Set(ref _aRConfirmDelDtOnSaleDoc, value); }
         private bool _isPODRequired;
-        public bool IsPODRequired { get { return _isPODRequired; } set { _isPODRequired = value; OnPropertyChanged(nameof(IsPODRequired)); } }
+        public bool IsPODRequired { get => _isPODRequired; set => Set(ref _isPODRequired, value); }
         private int _refChk;
-        public int RefChk { get { return _refChk; } set { _refChk = value; OnPropertyChanged(nameof(RefChk)); } }
+        public int RefChk { get => _refChk; set => Set(ref _refChk, value); }
         private int _processDocs;
-        public int ProcessDocs { get { return _processDocs; } set { _processDocs = value; OnPropertyChanged(nameof(ProcessDocs)); } }
+        public int ProcessDocs { get => _processDocs; set => Set(ref _processDocs, value); }
         private bool _bSNumbered;
-        public bool BSNumbered { get { return _bSNumbered; } set { _bSNumbered = value; OnPropertyChanged(nameof(BSNumbered)); } }
+        public bool BSNumbered { get => _bSNumbered; set => Set(ref _bSNumbered, value); }
         private bool _sendDirect;
-        public bool SendDirect { get { return _sendDirect; } set { _sendDirect = value; OnPropertyChanged(nameof(SendDirect)); } }
+        public bool SendDirect { get => _sendDirect; set => Set(ref _sendDirect, value); }
         private bool _addSignature;
-        public bool AddSignature { get { return _addSignature; } set { _addSignature = value; OnPropertyChanged(nameof(AddSignature)); } }
+        public bool AddSignature { get => _addSignature; set => Set(ref _addSignature, value); }
         private bool _aRShowPricesDAProcess;
-        public bool ARShowPricesDAProcess { get { return _aRShowPricesDAProcess; } set { _aRShowPricesDAProcess = value; OnPropertyChanged(nameof(ARShowPricesDAProcess)); } }
+        public bool ARShowPricesDAProcess { get => _aRShowPricesDAProcess; set => Set(ref _aRShowPricesDAProcess, value); }
         private bool _aRShowPricesDAPrint;
-        public bool ARShowPricesDAPrint { get { return _aRShowPricesDAPrint; } set { _aRShowPricesDAPrint = value; OnPropertyChanged(nameof(ARShowPricesDAPrint)); } }
+        public bool ARShowPricesDAPrint { get => _aRShowPricesDAPrint; set => Set(ref _aRShowPricesDAPrint, value); }
         private string _confirmDeliveryDateOnSaleDocumentRequired;
-        public string ConfirmDeliveryDateOnSaleDocumentRequired { get { return _confirmDeliveryDateOnSaleDocumentRequired; } set { _confirmDeliveryDateOnSaleDocumentRequired = value; OnPropertyChanged(nameof(ConfirmDeliveryDateOnSaleDocumentRequired)); } }
+        public string ConfirmDeliveryDateOnSaleDocumentRequired { get => _confirmDeliveryDateOnSaleDocumentRequired; set => Set(ref _confirmDeliveryDateOnSaleDocumentRequired, value); }
         private bool _noPreview;
-        public bool NoPreview { get { return _noPreview; } set { _noPreview = value; OnPropertyChanged(nameof(NoPreview)); } }
+        public bool NoPreview { get => _noPreview; set => Set(ref _noPreview, value); }
     }
 
     public partial class CoOptsNEntity : BaseEntity
     {
         private string _depreciationMethod1;
-        public string DepreciationMethod1 { get { return _depreciationMethod1; } set { _depreciationMethod1 = value; OnPropertyChanged(nameof(DepreciationMethod1)); } }
+        public string DepreciationMethod1 { get => _depreciationMethod1; set => Set(ref _depreciationMethod1, value); }
         private string _depreciationMethod2;
-        public string DepreciationMethod2 { get { return _depreciationMethod2; } set { _depreciationMethod2 = value; OnPropertyChanged(nameof(DepreciationMethod2)); } }
+        public string DepreciationMethod2 { get => _depreciationMethod2; set => Set(ref _depreciationMethod2, value); }
         private string _depreciationMethod3;
-        public string DepreciationMethod3 { get { return _depreciationMethod3; } set { _depreciationMethod3 = value; OnPropertyChanged(nameof(DepreciationMethod3)); } }
+        public string DepreciationMethod3 { get => _depreciationMethod3; set => Set(ref _depreciationMethod3, value); }
         private string _depreciationMethod4;
-        public string DepreciationMethod4 { get { return _depreciationMethod4; } set { _depreciationMethod4 = value; OnPropertyChanged(nameof(DepreciationMethod4)); } }
+        public string DepreciationMethod4 { get => _depreciationMethod4; set => Set(ref _depreciationMethod4, value); }
         private string _depreciationMethod5;
-        public string DepreciationMethod5 { get { return _depreciationMethod5; } set { _depreciationMethod5 = value; OnPropertyChanged(nameof(DepreciationMethod5)); } }
+        public string DepreciationMethod5 { get => _depreciationMethod5; set => Set(ref _depreciationMethod5, value); }
         private string _cheque;
-        public string Cheque { get { return _cheque; } set { _cheque = value; OnPropertyChanged(nameof(Cheque)); } }
+        public string Cheque { get => _cheque; set => Set(ref _cheque, value); }
         private bool _stateProvMandatory;
-        public bool StateProvMandatory { get { return _stateProvMandatory; } set { _stateProvMandatory = value; OnPropertyChanged(nameof(StateProvMandatory)); } }
+        public bool StateProvMandatory { get => _stateProvMandatory; set => Set(ref _stateProvMandatory, value); }
         private bool _cityProvMandatory;
-        public bool CityProvMandatory { get { return _cityProvMandatory; } set { _cityProvMandatory = value; OnPropertyChanged(nameof(CityProvMandatory)); } }
+        public bool CityProvMandatory { get => _cityProvMandatory; set => Set(ref _cityProvMandatory, value); }
         private bool _postalMandatory;
-        public bool PostalMandatory { get { return _postalMandatory; } set { _postalMandatory = value; OnPropertyChanged(nameof(PostalMandatory)); } }
+        public bool PostalMandatory { get => _postalMandatory; set => Set(ref _postalMandatory, value); }
         private bool _businessNoMandatory;
-        public bool BusinessNoMandatory { get { return _businessNoMandatory; } set { _businessNoMandatory = value; OnPropertyChanged(nameof(BusinessNoMandatory)); } }
+        public bool BusinessNoMandatory { get => _businessNoMandatory; set => Set(ref _businessNoMandatory, value); }
         private bool _customers;
-        public bool Customers { get { return _customers; } set { _customers = value; OnPropertyChanged(nameof(Customers)); } }
+        public bool Customers { get => _customers; set => Set(ref _customers, value); }
         private bool _vendors;
-        public bool Vendors { get { return _vendors; } set { _vendors = value; OnPropertyChanged(nameof(Vendors)); } }
+        public bool Vendors { get => _vendors; set => Set(ref _vendors, value); }
         private string _stateProv;
-        public string StateProv { get { return _stateProv; } set { _stateProv = value; OnPropertyChanged(nameof(StateProv)); } }
+        public string StateProv { get => _stateProv; set => Set(ref _stateProv, value); }
         private string _cityProv;
-        public string CityProv { get { return _cityProv; } set { _cityProv = value; OnPropertyChanged(nameof(CityProv)); } }
+        public string CityProv { get => _cityProv; set => Set(ref _cityProv, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _businessNo;
-        public string BusinessNo { get { return _businessNo; } set { _businessNo = value; OnPropertyChanged(nameof(BusinessNo)); } }
+        public string BusinessNo { get => _businessNo; set => Set(ref _businessNo, value); }
         private string _record;
-        public string Record { get { return _record; } set { _record = value; OnPropertyChanged(nameof(Record)); } }
+        public string Record { get => _record; set => Set(ref _record, value); }
         private string _open;
-        public string Open { get { return _open; } set { _open = value; OnPropertyChanged(nameof(Open)); } }
+        public string Open { get => _open; set => Set(ref _open, value); }
         private string _contact;
-        public string Contact { get { return _contact; } set { _contact = value; OnPropertyChanged(nameof(Contact)); } }
+        public string Contact { get => _contact; set => Set(ref _contact, value); }
         private string _contact2;
-        public string Contact2 { get { return _contact2; } set { _contact2 = value; OnPropertyChanged(nameof(Contact2)); } }
+        public string Contact2 { get => _contact2; set => Set(ref _contact2, value); }
         private string _buyoutCostEdit;
-        public string BuyoutCostEdit { get { return _buyoutCostEdit; } set { _buyoutCostEdit = value; OnPropertyChanged(nameof(BuyoutCostEdit)); } }
+        public string BuyoutCostEdit { get => _buyoutCostEdit; set => Set(ref _buyoutCostEdit, value); }
         private decimal _unitCost;
-        public decimal UnitCost { get { return _unitCost; } set { _unitCost = value; OnPropertyChanged(nameof(UnitCost)); } }
+        public decimal UnitCost { get => _unitCost; set => Set(ref _unitCost, value); }
         private string _vendInv;
-        public string VendInv { get { return _vendInv; } set { _vendInv = value; OnPropertyChanged(nameof(VendInv)); } }
+        public string VendInv { get => _vendInv; set => Set(ref _vendInv, value); }
         private string _voucher;
-        public string Voucher { get { return _voucher; } set { _voucher = value; OnPropertyChanged(nameof(Voucher)); } }
+        public string Voucher { get => _voucher; set => Set(ref _voucher, value); }
         private string _assetLocationLabel1;
-        public string AssetLocationLabel1 { get { return _assetLocationLabel1; } set { _assetLocationLabel1 = value; OnPropertyChanged(nameof(AssetLocationLabel1)); } }
+        public string AssetLocationLabel1 { get => _assetLocationLabel1; set => Set(ref _assetLocationLabel1, value); }
         private string _assetLocationLabel2;
-        public string AssetLocationLabel2 { get { return _assetLocationLabel2; } set { _assetLocationLabel2 = value; OnPropertyChanged(nameof(AssetLocationLabel2)); } }
+        public string AssetLocationLabel2 { get => _assetLocationLabel2; set => Set(ref _assetLocationLabel2, value); }
         private string _assetLocationLabel3;
-        public string AssetLocationLabel3 { get { return _assetLocationLabel3; } set { _assetLocationLabel3 = value; OnPropertyChanged(nameof(AssetLocationLabel3)); } }
+        public string AssetLocationLabel3 { get => _assetLocationLabel3; set => Set(ref _assetLocationLabel3, value); }
         private string _profitLossAfterTaxLabel;
-        public string ProfitLossAfterTaxLabel { get { return _profitLossAfterTaxLabel; } set { _profitLossAfterTaxLabel = value; OnPropertyChanged(nameof(ProfitLossAfterTaxLabel)); } }
+        public string ProfitLossAfterTaxLabel { get => _profitLossAfterTaxLabel; set => Set(ref _profitLossAfterTaxLabel, value); }
         private string _profitLossBeforeTaxLabel;
-        public string ProfitLossBeforeTaxLabel { get { return _profitLossBeforeTaxLabel; } set { _profitLossBeforeTaxLabel = value; OnPropertyChanged(nameof(ProfitLossBeforeTaxLabel)); } }
+        public string ProfitLossBeforeTaxLabel { get => _profitLossBeforeTaxLabel; set => Set(ref _profitLossBeforeTaxLabel, value); }
         private string _grossProfitLabel;
-        public string GrossProfitLabel { get { return _grossProfitLabel; } set { _grossProfitLabel = value; OnPropertyChanged(nameof(GrossProfitLabel)); } }
+        public string GrossProfitLabel { get => _grossProfitLabel; set => Set(ref _grossProfitLabel, value); }
         private string _operatingProfitLabel;
-        public string OperatingProfitLabel { get { return _operatingProfitLabel; } set { _operatingProfitLabel = value; OnPropertyChanged(nameof(OperatingProfitLabel)); } }
+        public string OperatingProfitLabel { get => _operatingProfitLabel; set => Set(ref _operatingProfitLabel, value); }
         private string _buyer;
-        public string Buyer { get { return _buyer; } set { _buyer = value; OnPropertyChanged(nameof(Buyer)); } }
+        public string Buyer { get => _buyer; set => Set(ref _buyer, value); }
     }
 
     public partial class CompanyBulletinsEntity : BaseEntity
     {
         private string _cRMGroup;
-        public string CRMGroup { get { return _cRMGroup; } set { _cRMGroup = value; OnPropertyChanged(nameof(CRMGroup)); } }
+        public string CRMGroup { get => _cRMGroup; set => Set(ref _cRMGroup, value); }
         private int _bulletinId;
-        public int BulletinId { get { return _bulletinId; } set { _bulletinId = value; OnPropertyChanged(nameof(BulletinId)); } }
+        public int BulletinId { get => _bulletinId; set => Set(ref _bulletinId, value); }
         private string _bulletinNote;
-        public string BulletinNote { get { return _bulletinNote; } set { _bulletinNote = value; OnPropertyChanged(nameof(BulletinNote)); } }
+        public string BulletinNote { get => _bulletinNote; set => Set(ref _bulletinNote, value); }
         private DateTime _bulletinDate;
-        public DateTime BulletinDate { get { return _bulletinDate; } set { _bulletinDate = value; OnPropertyChanged(nameof(BulletinDate)); } }
+        public DateTime BulletinDate { get => _bulletinDate; set => Set(ref _bulletinDate, value); }
         private ObservableCollection<CompanyBulletinsUserEntity> _companyBulletinUser;
-        public ObservableCollection<CompanyBulletinsUserEntity> CompanyBulletinUser { get { return _companyBulletinUser; } set { _companyBulletinUser = value; OnPropertyChanged(nameof(CompanyBulletinUser)); } }
+        public ObservableCollection<CompanyBulletinsUserEntity> CompanyBulletinUser { get => _companyBulletinUser; set => Set(ref _companyBulletinUser, value); }
         private string _ownerName;
-        public string OwnerName { get { return _ownerName; } set { _ownerName = value; OnPropertyChanged(nameof(OwnerName)); } }
+        public string OwnerName { get => _ownerName; set => Set(ref _ownerName, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _updatedUser;
-        public string UpdatedUser { get { return _updatedUser; } set { _updatedUser = value; OnPropertyChanged(nameof(UpdatedUser)); } }
+        public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _createdUser;
-        public string CreatedUser { get { return _createdUser; } set { _createdUser = value; OnPropertyChanged(nameof(CreatedUser)); } }
+        public string CreatedUser { get => _createdUser; set => Set(ref _createdUser, value); }
         private bool _isRead;
-        public bool IsRead { get { return _isRead; } set { _isRead = value; OnPropertyChanged(nameof(IsRead)); } }
+        public bool IsRead { get => _isRead; set => Set(ref _isRead, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
     }
 
     public partial class CompanyBulletinsNotificationsEntity : BaseEntity
     {
         private bool _isRead;
-        public bool IsRead { get { return _isRead; } set { _isRead = value; OnPropertyChanged(nameof(IsRead)); } }
+        public bool IsRead { get => _isRead; set => Set(ref _isRead, value); }
     }
 
     public partial class CompanyBulletinsUserEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
     }
 
     public partial class CompanyDataEntity : BaseEntity
@@ -1904,91 +1904,91 @@ namespace Palladium.Entities
     public partial class CompanyEntity : BaseEntity
     {
         private byte[] _logo;
-        public byte[] Logo { get { return _logo; } set { _logo = value; OnPropertyChanged(nameof(Logo)); } }
+        public byte[] Logo { get => _logo; set => Set(ref _logo, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _phone1;
-        public string Phone1 { get { return _phone1; } set { _phone1 = value; OnPropertyChanged(nameof(Phone1)); } }
+        public string Phone1 { get => _phone1; set => Set(ref _phone1, value); }
         private string _fax;
-        public string Fax { get { return _fax; } set { _fax = value; OnPropertyChanged(nameof(Fax)); } }
+        public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private string _cK;
-        public string CK { get { return _cK; } set { _cK = value; OnPropertyChanged(nameof(CK)); } }
+        public string CK { get => _cK; set => Set(ref _cK, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private string _phone2;
-        public string Phone2 { get { return _phone2; } set { _phone2 = value; OnPropertyChanged(nameof(Phone2)); } }
+        public string Phone2 { get => _phone2; set => Set(ref _phone2, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
         private DateTime _earliestTran;
-        public DateTime EarliestTran { get { return _earliestTran; } set { _earliestTran = value; OnPropertyChanged(nameof(EarliestTran)); } }
+        public DateTime EarliestTran { get => _earliestTran; set => Set(ref _earliestTran, value); }
         private DateTime _periodClose;
-        public DateTime PeriodClose { get { return _periodClose; } set { _periodClose = value; OnPropertyChanged(nameof(PeriodClose)); } }
+        public DateTime PeriodClose { get => _periodClose; set => Set(ref _periodClose, value); }
         private DateTime _lYStarted;
-        public DateTime LYStarted { get { return _lYStarted; } set { _lYStarted = value; OnPropertyChanged(nameof(LYStarted)); } }
+        public DateTime LYStarted { get => _lYStarted; set => Set(ref _lYStarted, value); }
         private DateTime _lYEnded;
-        public DateTime LYEnded { get { return _lYEnded; } set { _lYEnded = value; OnPropertyChanged(nameof(LYEnded)); } }
+        public DateTime LYEnded { get => _lYEnded; set => Set(ref _lYEnded, value); }
         private DateTime _yearStarts;
-        public DateTime YearStarts { get { return _yearStarts; } set { _yearStarts = value; OnPropertyChanged(nameof(YearStarts)); } }
+        public DateTime YearStarts { get => _yearStarts; set => Set(ref _yearStarts, value); }
         private DateTime _yearEnds;
-        public DateTime YearEnds { get { return _yearEnds; } set { _yearEnds = value; OnPropertyChanged(nameof(YearEnds)); } }
+        public DateTime YearEnds { get => _yearEnds; set => Set(ref _yearEnds, value); }
         private string _coSerial;
-        public string CoSerial { get { return _coSerial; } set { _coSerial = value; OnPropertyChanged(nameof(CoSerial)); } }
+        public string CoSerial { get => _coSerial; set => Set(ref _coSerial, value); }
         private string _cloudUserName;
-        public string CloudUserName { get { return _cloudUserName; } set { _cloudUserName = value; OnPropertyChanged(nameof(CloudUserName)); } }
+        public string CloudUserName { get => _cloudUserName; set => Set(ref _cloudUserName, value); }
         private string _cloudPassword;
-        public string CloudPassword { get { return _cloudPassword; } set { _cloudPassword = value; OnPropertyChanged(nameof(CloudPassword)); } }
+        public string CloudPassword { get => _cloudPassword; set => Set(ref _cloudPassword, value); }
         private string _facebook;
-        public string Facebook { get { return _facebook; } set { _facebook = value; OnPropertyChanged(nameof(Facebook)); } }
+        public string Facebook { get => _facebook; set => Set(ref _facebook, value); }
         private string _linkedIn;
-        public string LinkedIn { get { return _linkedIn; } set { _linkedIn = value; OnPropertyChanged(nameof(LinkedIn)); } }
+        public string LinkedIn { get => _linkedIn; set => Set(ref _linkedIn, value); }
         private string _companyName;
-        public string CompanyName { get { return _companyName; } set { _companyName = value; OnPropertyChanged(nameof(CompanyName)); } }
+        public string CompanyName { get => _companyName; set => Set(ref _companyName, value); }
     }
 
     public partial class CompanyLocEntity : BaseEntity
     {
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
     }
 
     public partial class CompanyUserEntity : BaseEntity
     {
         private string _dBName;
-        public string DBName { get { return _dBName; } set { _dBName = value; OnPropertyChanged(nameof(DBName)); } }
+        public string DBName { get => _dBName; set => Set(ref _dBName, value); }
         private string _machineName;
-        public string MachineName { get { return _machineName; } set { _machineName = value; OnPropertyChanged(nameof(MachineName)); } }
+        public string MachineName { get => _machineName; set => Set(ref _machineName, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private string _sPID;
-        public string SPID { get { return _sPID; } set { _sPID = value; OnPropertyChanged(nameof(SPID)); } }
+        public string SPID { get => _sPID; set => Set(ref _sPID, value); }
     }
 
     public partial class ConfigurationMenuItemEntity : BaseEntity
@@ -1998,343 +1998,343 @@ namespace Palladium.Entities
     public partial class ContactEntity : BaseEntity
     {
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _jobTitle;
-        public string JobTitle { get { return _jobTitle; } set { _jobTitle = value; OnPropertyChanged(nameof(JobTitle)); } }
+        public string JobTitle { get => _jobTitle; set => Set(ref _jobTitle, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 
     public partial class ContactsEntity : BaseEntity
     {
         private string _emailID;
-        public string EmailID { get { return _emailID; } set { _emailID = value; OnPropertyChanged(nameof(EmailID)); } }
+        public string EmailID { get => _emailID; set => Set(ref _emailID, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _contactFrom;
-        public string ContactFrom { get { return _contactFrom; } set { _contactFrom = value; OnPropertyChanged(nameof(ContactFrom)); } }
+        public string ContactFrom { get => _contactFrom; set => Set(ref _contactFrom, value); }
     }
 
     public partial class ContainerEntity : BaseEntity
     {
         private string _cntDocID;
-        public string CntDocID { get { return _cntDocID; } set { _cntDocID = value; OnPropertyChanged(nameof(CntDocID)); } }
+        public string CntDocID { get => _cntDocID; set => Set(ref _cntDocID, value); }
         private string _shpDocID;
-        public string ShpDocID { get { return _shpDocID; } set { _shpDocID = value; OnPropertyChanged(nameof(ShpDocID)); } }
+        public string ShpDocID { get => _shpDocID; set => Set(ref _shpDocID, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private decimal _cubeVolume;
-        public decimal CubeVolume { get { return _cubeVolume; } set { _cubeVolume = value; OnPropertyChanged(nameof(CubeVolume)); } }
+        public decimal CubeVolume { get => _cubeVolume; set => Set(ref _cubeVolume, value); }
         private decimal _weight;
-        public decimal Weight { get { return _weight; } set { _weight = value; OnPropertyChanged(nameof(Weight)); } }
+        public decimal Weight { get => _weight; set => Set(ref _weight, value); }
         private bool _isCustMultiple;
-        public bool IsCustMultiple { get { return _isCustMultiple; } set { _isCustMultiple = value; OnPropertyChanged(nameof(IsCustMultiple)); } }
+        public bool IsCustMultiple { get => _isCustMultiple; set => Set(ref _isCustMultiple, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private decimal _volW;
-        public decimal VolW { get { return _volW; } set { _volW = value; OnPropertyChanged(nameof(VolW)); } }
+        public decimal VolW { get => _volW; set => Set(ref _volW, value); }
         private decimal _volD;
-        public decimal VolD { get { return _volD; } set { _volD = value; OnPropertyChanged(nameof(VolD)); } }
+        public decimal VolD { get => _volD; set => Set(ref _volD, value); }
         private decimal _volH;
-        public decimal VolH { get { return _volH; } set { _volH = value; OnPropertyChanged(nameof(VolH)); } }
+        public decimal VolH { get => _volH; set => Set(ref _volH, value); }
         private string _deliveryVehicleCode;
-        public string DeliveryVehicleCode { get { return _deliveryVehicleCode; } set { _deliveryVehicleCode = value; OnPropertyChanged(nameof(DeliveryVehicleCode)); } }
+        public string DeliveryVehicleCode { get => _deliveryVehicleCode; set => Set(ref _deliveryVehicleCode, value); }
         private string _deliveryDriverCode;
-        public string DeliveryDriverCode { get { return _deliveryDriverCode; } set { _deliveryDriverCode = value; OnPropertyChanged(nameof(DeliveryDriverCode)); } }
+        public string DeliveryDriverCode { get => _deliveryDriverCode; set => Set(ref _deliveryDriverCode, value); }
         private string _deliveryRouteCode;
-        public string DeliveryRouteCode { get { return _deliveryRouteCode; } set { _deliveryRouteCode = value; OnPropertyChanged(nameof(DeliveryRouteCode)); } }
+        public string DeliveryRouteCode { get => _deliveryRouteCode; set => Set(ref _deliveryRouteCode, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _trackingNo;
-        public string TrackingNo { get { return _trackingNo; } set { _trackingNo = value; OnPropertyChanged(nameof(TrackingNo)); } }
+        public string TrackingNo { get => _trackingNo; set => Set(ref _trackingNo, value); }
         private string _wayBillNo;
-        public string WayBillNo { get { return _wayBillNo; } set { _wayBillNo = value; OnPropertyChanged(nameof(WayBillNo)); } }
+        public string WayBillNo { get => _wayBillNo; set => Set(ref _wayBillNo, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private int _sequenceNo;
-        public int SequenceNo { get { return _sequenceNo; } set { _sequenceNo = value; OnPropertyChanged(nameof(SequenceNo)); } }
+        public int SequenceNo { get => _sequenceNo; set => Set(ref _sequenceNo, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _deliveryRouteDesc;
-        public string DeliveryRouteDesc { get { return _deliveryRouteDesc; } set { _deliveryRouteDesc = value; OnPropertyChanged(nameof(DeliveryRouteDesc)); } }
+        public string DeliveryRouteDesc { get => _deliveryRouteDesc; set => Set(ref _deliveryRouteDesc, value); }
         private string _deliveryVehicleDesc;
-        public string DeliveryVehicleDesc { get { return _deliveryVehicleDesc; } set { _deliveryVehicleDesc = value; OnPropertyChanged(nameof(DeliveryVehicleDesc)); } }
+        public string DeliveryVehicleDesc { get => _deliveryVehicleDesc; set => Set(ref _deliveryVehicleDesc, value); }
         private string _deliveryDriverDesc;
-        public string DeliveryDriverDesc { get { return _deliveryDriverDesc; } set { _deliveryDriverDesc = value; OnPropertyChanged(nameof(DeliveryDriverDesc)); } }
+        public string DeliveryDriverDesc { get => _deliveryDriverDesc; set => Set(ref _deliveryDriverDesc, value); }
         private int _width;
-        public int Width { get { return _width; } set { _width = value; OnPropertyChanged(nameof(Width)); } }
+        public int Width { get => _width; set => Set(ref _width, value); }
         private int _height;
-        public int Height { get { return _height; } set { _height = value; OnPropertyChanged(nameof(Height)); } }
+        public int Height { get => _height; set => Set(ref _height, value); }
         private string _depth;
-        public string Depth { get { return _depth; } set { _depth = value; OnPropertyChanged(nameof(Depth)); } }
+        public string Depth { get => _depth; set => Set(ref _depth, value); }
         private decimal _totalValue;
-        public decimal TotalValue { get { return _totalValue; } set { _totalValue = value; OnPropertyChanged(nameof(TotalValue)); } }
+        public decimal TotalValue { get => _totalValue; set => Set(ref _totalValue, value); }
     }
 
     public partial class ContractBillDTEntity : BaseEntity
     {
         private decimal _autoBuildLRC;
-        public decimal AutoBuildLRC { get { return _autoBuildLRC; } set { _autoBuildLRC = value; OnPropertyChanged(nameof(AutoBuildLRC)); } }
+        public decimal AutoBuildLRC { get => _autoBuildLRC; set => Set(ref _autoBuildLRC, value); }
         private decimal _autoBuildMALocDef;
-        public decimal AutoBuildMALocDef { get { return _autoBuildMALocDef; } set { _autoBuildMALocDef = value; OnPropertyChanged(nameof(AutoBuildMALocDef)); } }
+        public decimal AutoBuildMALocDef { get => _autoBuildMALocDef; set => Set(ref _autoBuildMALocDef, value); }
         private decimal _autoBuildMALocation;
-        public decimal AutoBuildMALocation { get { return _autoBuildMALocation; } set { _autoBuildMALocation = value; OnPropertyChanged(nameof(AutoBuildMALocation)); } }
+        public decimal AutoBuildMALocation { get => _autoBuildMALocation; set => Set(ref _autoBuildMALocation, value); }
         private decimal _autoBuildMAMain;
-        public decimal AutoBuildMAMain { get { return _autoBuildMAMain; } set { _autoBuildMAMain = value; OnPropertyChanged(nameof(AutoBuildMAMain)); } }
+        public decimal AutoBuildMAMain { get => _autoBuildMAMain; set => Set(ref _autoBuildMAMain, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private decimal _price;
-        public decimal Price { get { return _price; } set { _price = value; OnPropertyChanged(nameof(Price)); } }
+        public decimal Price { get => _price; set => Set(ref _price, value); }
         private decimal _lineTot;
-        public decimal LineTot { get { return _lineTot; } set { _lineTot = value; OnPropertyChanged(nameof(LineTot)); } }
+        public decimal LineTot { get => _lineTot; set => Set(ref _lineTot, value); }
         private decimal _lineDiscAmt;
-        public decimal LineDiscAmt { get { return _lineDiscAmt; } set { _lineDiscAmt = value; OnPropertyChanged(nameof(LineDiscAmt)); } }
+        public decimal LineDiscAmt { get => _lineDiscAmt; set => Set(ref _lineDiscAmt, value); }
         private decimal _lineTaxAmt;
-        public decimal LineTaxAmt { get { return _lineTaxAmt; } set { _lineTaxAmt = value; OnPropertyChanged(nameof(LineTaxAmt)); } }
+        public decimal LineTaxAmt { get => _lineTaxAmt; set => Set(ref _lineTaxAmt, value); }
         private decimal _lineDiscPerc;
-        public decimal LineDiscPerc { get { return _lineDiscPerc; } set { _lineDiscPerc = value; OnPropertyChanged(nameof(LineDiscPerc)); } }
+        public decimal LineDiscPerc { get => _lineDiscPerc; set => Set(ref _lineDiscPerc, value); }
         private int _billingMethod;
-        public int BillingMethod { get { return _billingMethod; } set { _billingMethod = value; OnPropertyChanged(nameof(BillingMethod)); } }
+        public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
         private decimal _eaIncTaxf;
-        public decimal EaIncTaxf { get { return _eaIncTaxf; } set { _eaIncTaxf = value; OnPropertyChanged(nameof(EaIncTaxf)); } }
+        public decimal EaIncTaxf { get => _eaIncTaxf; set => Set(ref _eaIncTaxf, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private string _dimProCode;
-        public string DimProCode { get { return _dimProCode; } set { _dimProCode = value; OnPropertyChanged(nameof(DimProCode)); } }
+        public string DimProCode { get => _dimProCode; set => Set(ref _dimProCode, value); }
         private decimal _autoBuildSC;
-        public decimal AutoBuildSC { get { return _autoBuildSC; } set { _autoBuildSC = value; OnPropertyChanged(nameof(AutoBuildSC)); } }
+        public decimal AutoBuildSC { get => _autoBuildSC; set => Set(ref _autoBuildSC, value); }
         private bool _isAutoBuildSameLoc;
-        public bool IsAutoBuildSameLoc { get { return _isAutoBuildSameLoc; } set { _isAutoBuildSameLoc = value; OnPropertyChanged(nameof(IsAutoBuildSameLoc)); } }
+        public bool IsAutoBuildSameLoc { get => _isAutoBuildSameLoc; set => Set(ref _isAutoBuildSameLoc, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private bool _discountTax;
-        public bool DiscountTax { get { return _discountTax; } set { _discountTax = value; OnPropertyChanged(nameof(DiscountTax)); } }
+        public bool DiscountTax { get => _discountTax; set => Set(ref _discountTax, value); }
         private bool _allowAnnualIncrease;
-        public bool AllowAnnualIncrease { get { return _allowAnnualIncrease; } set { _allowAnnualIncrease = value; OnPropertyChanged(nameof(AllowAnnualIncrease)); } }
+        public bool AllowAnnualIncrease { get => _allowAnnualIncrease; set => Set(ref _allowAnnualIncrease, value); }
         private string _contBillType;
-        public string ContBillType { get { return _contBillType; } set { _contBillType = value; OnPropertyChanged(nameof(ContBillType)); } }
+        public string ContBillType { get => _contBillType; set => Set(ref _contBillType, value); }
         private decimal _lineDiscAmtF;
-        public decimal LineDiscAmtF { get { return _lineDiscAmtF; } set { _lineDiscAmtF = value; OnPropertyChanged(nameof(LineDiscAmtF)); } }
+        public decimal LineDiscAmtF { get => _lineDiscAmtF; set => Set(ref _lineDiscAmtF, value); }
         private bool _isDelCost;
-        public bool IsDelCost { get { return _isDelCost; } set { _isDelCost = value; OnPropertyChanged(nameof(IsDelCost)); } }
+        public bool IsDelCost { get => _isDelCost; set => Set(ref _isDelCost, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _priceEaInc;
-        public decimal PriceEaInc { get { return _priceEaInc; } set { _priceEaInc = value; OnPropertyChanged(nameof(PriceEaInc)); } }
+        public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private decimal _stockQty;
-        public decimal StockQty { get { return _stockQty; } set { _stockQty = value; OnPropertyChanged(nameof(StockQty)); } }
+        public decimal StockQty { get => _stockQty; set => Set(ref _stockQty, value); }
         private string _stockUnit;
-        public string StockUnit { get { return _stockUnit; } set { _stockUnit = value; OnPropertyChanged(nameof(StockUnit)); } }
+        public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private bool _isInvSerialType;
-        public bool IsInvSerialType { get { return _isInvSerialType; } set { _isInvSerialType = value; OnPropertyChanged(nameof(IsInvSerialType)); } }
+        public bool IsInvSerialType { get => _isInvSerialType; set => Set(ref _isInvSerialType, value); }
         private decimal _buyoutCost;
-        public decimal BuyoutCost { get { return _buyoutCost; } set { _buyoutCost = value; OnPropertyChanged(nameof(BuyoutCost)); } }
+        public decimal BuyoutCost { get => _buyoutCost; set => Set(ref _buyoutCost, value); }
         private bool _isAutoBuild;
-        public bool IsAutoBuild { get { return _isAutoBuild; } set { _isAutoBuild = value; OnPropertyChanged(nameof(IsAutoBuild)); } }
+        public bool IsAutoBuild { get => _isAutoBuild; set => Set(ref _isAutoBuild, value); }
         private decimal _gPCalc;
-        public decimal GPCalc { get { return _gPCalc; } set { _gPCalc = value; OnPropertyChanged(nameof(GPCalc)); } }
+        public decimal GPCalc { get => _gPCalc; set => Set(ref _gPCalc, value); }
         private decimal _itemWeight;
-        public decimal ItemWeight { get { return _itemWeight; } set { _itemWeight = value; OnPropertyChanged(nameof(ItemWeight)); } }
+        public decimal ItemWeight { get => _itemWeight; set => Set(ref _itemWeight, value); }
         private decimal _volumetricWeight;
-        public decimal VolumetricWeight { get { return _volumetricWeight; } set { _volumetricWeight = value; OnPropertyChanged(nameof(VolumetricWeight)); } }
+        public decimal VolumetricWeight { get => _volumetricWeight; set => Set(ref _volumetricWeight, value); }
         private decimal _lineTotInc;
-        public decimal LineTotInc { get { return _lineTotInc; } set { _lineTotInc = value; OnPropertyChanged(nameof(LineTotInc)); } }
+        public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
     }
 
     public partial class ContractBillEntity : BaseEntity
     {
         private ContractBillDTEntity _contractBillDTEntity;
-        public ContractBillDTEntity ContractBillDTEntity { get { return _contractBillDTEntity; } set { _contractBillDTEntity = value; OnPropertyChanged(nameof(ContractBillDTEntity)); } }
+        public ContractBillDTEntity ContractBillDTEntity { get => _contractBillDTEntity; set => Set(ref _contractBillDTEntity, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private string _contDocID;
-        public string ContDocID { get { return _contDocID; } set { _contDocID = value; OnPropertyChanged(nameof(ContDocID)); } }
+        public string ContDocID { get => _contDocID; set => Set(ref _contDocID, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _discAmt;
-        public decimal DiscAmt { get { return _discAmt; } set { _discAmt = value; OnPropertyChanged(nameof(DiscAmt)); } }
+        public decimal DiscAmt { get => _discAmt; set => Set(ref _discAmt, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private string _paidBy;
-        public string PaidBy { get { return _paidBy; } set { _paidBy = value; OnPropertyChanged(nameof(PaidBy)); } }
+        public string PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _contBillType;
-        public string ContBillType { get { return _contBillType; } set { _contBillType = value; OnPropertyChanged(nameof(ContBillType)); } }
+        public string ContBillType { get => _contBillType; set => Set(ref _contBillType, value); }
         private string _contractTo;
-        public string ContractTo { get { return _contractTo; } set { _contractTo = value; OnPropertyChanged(nameof(ContractTo)); } }
+        public string ContractTo { get => _contractTo; set => Set(ref _contractTo, value); }
         private string _custAccount;
-        public string CustAccount { get { return _custAccount; } set { _custAccount = value; OnPropertyChanged(nameof(CustAccount)); } }
+        public string CustAccount { get => _custAccount; set => Set(ref _custAccount, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private decimal _discAmtF;
-        public decimal DiscAmtF { get { return _discAmtF; } set { _discAmtF = value; OnPropertyChanged(nameof(DiscAmtF)); } }
+        public decimal DiscAmtF { get => _discAmtF; set => Set(ref _discAmtF, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private int? _contractPriceIncrease;
-        public int? ContractPriceIncrease { get { return _contractPriceIncrease; } set { _contractPriceIncrease = value; OnPropertyChanged(nameof(ContractPriceIncrease)); } }
+        public int? ContractPriceIncrease { get => _contractPriceIncrease; set => Set(ref _contractPriceIncrease, value); }
         private DateTime? _increaseStartDate;
-        public DateTime? IncreaseStartDate { get { return _increaseStartDate; } set { _increaseStartDate = value; OnPropertyChanged(nameof(IncreaseStartDate)); } }
+        public DateTime? IncreaseStartDate { get => _increaseStartDate; set => Set(ref _increaseStartDate, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private DateTime? _field13;
-        public DateTime? Field13 { get { return _field13; } set { _field13 = value; OnPropertyChanged(nameof(Field13)); } }
+        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
-        public DateTime? Field14 { get { return _field14; } set { _field14 = value; OnPropertyChanged(nameof(Field14)); } }
+        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _allowAnnualIncrease;
-        public bool AllowAnnualIncrease { get { return _allowAnnualIncrease; } set { _allowAnnualIncrease = value; OnPropertyChanged(nameof(AllowAnnualIncrease)); } }
+        public bool AllowAnnualIncrease { get => _allowAnnualIncrease; set => Set(ref _allowAnnualIncrease, value); }
         private bool _printed;
-        public bool Printed { get { return _printed; } set { _printed = value; OnPropertyChanged(nameof(Printed)); } }
+        public bool Printed { get => _printed; set => Set(ref _printed, value); }
         private bool _emailed;
-        public bool Emailed { get { return _emailed; } set { _emailed = value; OnPropertyChanged(nameof(Emailed)); } }
+        public bool Emailed { get => _emailed; set => Set(ref _emailed, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private string _subFormated;
-        public string SubFormated { get { return _subFormated; } set { _subFormated = value; OnPropertyChanged(nameof(SubFormated)); } }
+        public string SubFormated { get => _subFormated; set => Set(ref _subFormated, value); }
         private string _totFormatted;
-        public string TotFormatted { get { return _totFormatted; } set { _totFormatted = value; OnPropertyChanged(nameof(TotFormatted)); } }
+        public string TotFormatted { get => _totFormatted; set => Set(ref _totFormatted, value); }
         private string _discFormatted;
-        public string DiscFormatted { get { return _discFormatted; } set { _discFormatted = value; OnPropertyChanged(nameof(DiscFormatted)); } }
+        public string DiscFormatted { get => _discFormatted; set => Set(ref _discFormatted, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _subF;
-        public string SubF { get { return _subF; } set { _subF = value; OnPropertyChanged(nameof(SubF)); } }
+        public string SubF { get => _subF; set => Set(ref _subF, value); }
         private decimal _vATF;
-        public decimal VATF { get { return _vATF; } set { _vATF = value; OnPropertyChanged(nameof(VATF)); } }
+        public decimal VATF { get => _vATF; set => Set(ref _vATF, value); }
         private decimal _totalF;
-        public decimal TotalF { get { return _totalF; } set { _totalF = value; OnPropertyChanged(nameof(TotalF)); } }
+        public decimal TotalF { get => _totalF; set => Set(ref _totalF, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _deliveryCost;
-        public decimal DeliveryCost { get { return _deliveryCost; } set { _deliveryCost = value; OnPropertyChanged(nameof(DeliveryCost)); } }
+        public decimal DeliveryCost { get => _deliveryCost; set => Set(ref _deliveryCost, value); }
         private decimal _totalWeight;
-        public decimal TotalWeight { get { return _totalWeight; } set { _totalWeight = value; OnPropertyChanged(nameof(TotalWeight)); } }
+        public decimal TotalWeight { get => _totalWeight; set => Set(ref _totalWeight, value); }
         private decimal _totalVolWeight;
-        public decimal TotalVolWeight { get { return _totalVolWeight; } set { _totalVolWeight = value; OnPropertyChanged(nameof(TotalVolWeight)); } }
+        public decimal TotalVolWeight { get => _totalVolWeight; set => Set(ref _totalVolWeight, value); }
     }
 
     public partial class ContractBillInvoiceEntity : BaseEntity
     {
         private string _contBillType;
-        public string ContBillType { get { return _contBillType; } set { _contBillType = value; OnPropertyChanged(nameof(ContBillType)); } }
+        public string ContBillType { get => _contBillType; set => Set(ref _contBillType, value); }
         private string _contDocID;
-        public string ContDocID { get { return _contDocID; } set { _contDocID = value; OnPropertyChanged(nameof(ContDocID)); } }
+        public string ContDocID { get => _contDocID; set => Set(ref _contDocID, value); }
     }
 
     public partial class ContractBillingTypesEntity : BaseEntity
     {
         private int _chargeonFreqType;
-        public int ChargeonFreqType { get { return _chargeonFreqType; } set { _chargeonFreqType = value; OnPropertyChanged(nameof(ChargeonFreqType)); } }
+        public int ChargeonFreqType { get => _chargeonFreqType; set => Set(ref _chargeonFreqType, value); }
         private bool _isLimitOccurrence;
-        public bool IsLimitOccurrence { get { return _isLimitOccurrence; } set { _isLimitOccurrence = value; OnPropertyChanged(nameof(IsLimitOccurrence)); } }
+        public bool IsLimitOccurrence { get => _isLimitOccurrence; set => Set(ref _isLimitOccurrence, value); }
         private int _limitOccurrenceTimes;
-        public int LimitOccurrenceTimes { get { return _limitOccurrenceTimes; } set { _limitOccurrenceTimes = value; OnPropertyChanged(nameof(LimitOccurrenceTimes)); } }
+        public int LimitOccurrenceTimes { get => _limitOccurrenceTimes; set => Set(ref _limitOccurrenceTimes, value); }
         private string _contBillType;
-        public string ContBillType { get { return _contBillType; } set { _contBillType = value; OnPropertyChanged(nameof(ContBillType)); } }
+        public string ContBillType { get => _contBillType; set => Set(ref _contBillType, value); }
         private int _chargeonDay;
-        public int ChargeonDay { get { return _chargeonDay; } set { _chargeonDay = value; OnPropertyChanged(nameof(ChargeonDay)); } }
+        public int ChargeonDay { get => _chargeonDay; set => Set(ref _chargeonDay, value); }
         private string _contBillTypeDesc;
-        public string ContBillTypeDesc { get { return _contBillTypeDesc; } set { _contBillTypeDesc = value; OnPropertyChanged(nameof(ContBillTypeDesc)); } }
+        public string ContBillTypeDesc { get => _contBillTypeDesc; set => Set(ref _contBillTypeDesc, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private bool _isChargeImmediate;
-        public bool IsChargeImmediate { get { return _isChargeImmediate; } set { _isChargeImmediate = value; OnPropertyChanged(nameof(IsChargeImmediate)); } }
+        public bool IsChargeImmediate { get => _isChargeImmediate; set => Set(ref _isChargeImmediate, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private int _chargeonFreq;
-        public int ChargeonFreq { get { return _chargeonFreq; } set { _chargeonFreq = value; OnPropertyChanged(nameof(ChargeonFreq)); } }
+        public int ChargeonFreq { get => _chargeonFreq; set => Set(ref _chargeonFreq, value); }
     }
 
     public partial class ContractHelperEntity : BaseEntity
@@ -2344,853 +2344,851 @@ namespace Palladium.Entities
     public partial class CountryEntity : BaseEntity
     {
         private string _countryName;
-        public string CountryName { get { return _countryName; } set { _countryName = value; OnPropertyChanged(nameof(CountryName)); } }
+        public string CountryName { get => _countryName; set => Set(ref _countryName, value); }
         private string _displayName;
-        public string DisplayName { get { return _displayName; } set { _displayName = value; OnPropertyChanged(nameof(DisplayName)); } }
+        public string DisplayName { get => _displayName; set => Set(ref _displayName, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
         private string _telCode;
-        public string TelCode { get { return _telCode; } set { _telCode = value; OnPropertyChanged(nameof(TelCode)); } }
+        public string TelCode { get => _telCode; set => Set(ref _telCode, value); }
     }
 
     public partial class CreditNoteReasonCodesEntity : BaseEntity
     {
         private string _cNReasonCode;
-        public string CNReasonCode { get { return _cNReasonCode; } set { _cNReasonCode = value; OnPropertyChanged(nameof(CNReasonCode)); } }
+        public string CNReasonCode { get => _cNReasonCode; set => Set(ref _cNReasonCode, value); }
         private string _cNReasonDesc;
-        public string CNReasonDesc { get { return _cNReasonDesc; } set { _cNReasonDesc = value; OnPropertyChanged(nameof(CNReasonDesc)); } }
+        public string CNReasonDesc { get => _cNReasonDesc; set => Set(ref _cNReasonDesc, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class CurrencyEntity : BaseEntity
     {
         private string _currencyCode;
-        public string CurrencyCode { get { return _currencyCode; } set { _currencyCode = value; OnPropertyChanged(nameof(CurrencyCode)); } }
+        public string CurrencyCode { get => _currencyCode; set => Set(ref _currencyCode, value); }
         private string _currencySymbol;
-        public string CurrencySymbol { get { return _currencySymbol; } set { _currencySymbol = value; OnPropertyChanged(nameof(CurrencySymbol)); } }
+        public string CurrencySymbol { get => _currencySymbol; set => Set(ref _currencySymbol, value); }
         private string _currencyName;
-        public string CurrencyName { get { return _currencyName; } set { _currencyName = value; OnPropertyChanged(nameof(CurrencyName)); } }
+        public string CurrencyName { get => _currencyName; set => Set(ref _currencyName, value); }
         private bool _isHomeCurrency;
-        public bool IsHomeCurrency { get { return _isHomeCurrency; } set { _isHomeCurrency = value; OnPropertyChanged(nameof(IsHomeCurrency)); } }
+        public bool IsHomeCurrency { get => _isHomeCurrency; set => Set(ref _isHomeCurrency, value); }
         private string _thousandSymbol;
-        public string ThousandSymbol { get { return _thousandSymbol; } set { _thousandSymbol = value; OnPropertyChanged(nameof(ThousandSymbol)); } }
+        public string ThousandSymbol { get => _thousandSymbol; set => Set(ref _thousandSymbol, value); }
         private string _decimalSymbol;
-        public string DecimalSymbol { get { return _decimalSymbol; } set { _decimalSymbol = value; OnPropertyChanged(nameof(DecimalSymbol)); } }
+        public string DecimalSymbol { get => _decimalSymbol; set => Set(ref _decimalSymbol, value); }
         private byte _decimalPlaces;
-        public byte DecimalPlaces { get { return _decimalPlaces; } set { _decimalPlaces = value; OnPropertyChanged(nameof(DecimalPlaces)); } }
+        public byte DecimalPlaces { get => _decimalPlaces; set => Set(ref _decimalPlaces, value); }
         private bool _isTrailing;
-        public bool IsTrailing { get { return _isTrailing; } set { _isTrailing = value; OnPropertyChanged(nameof(IsTrailing)); } }
+        public bool IsTrailing { get => _isTrailing; set => Set(ref _isTrailing, value); }
         private bool _isUpdateMon;
-        public bool IsUpdateMon { get { return _isUpdateMon; } set { _isUpdateMon = value; OnPropertyChanged(nameof(IsUpdateMon)); } }
+        public bool IsUpdateMon { get => _isUpdateMon; set => Set(ref _isUpdateMon, value); }
         private bool _isUpdateTue;
-        public bool IsUpdateTue { get { return _isUpdateTue; } set { _isUpdateTue = value; OnPropertyChanged(nameof(IsUpdateTue)); } }
+        public bool IsUpdateTue { get => _isUpdateTue; set => Set(ref _isUpdateTue, value); }
         private bool _isUpdateWed;
-        public bool IsUpdateWed { get { return _isUpdateWed; } set { _isUpdateWed = value; OnPropertyChanged(nameof(IsUpdateWed)); } }
+        public bool IsUpdateWed { get => _isUpdateWed; set => Set(ref _isUpdateWed, value); }
         private bool _isUpdateThu;
-        public bool IsUpdateThu { get { return _isUpdateThu; } set { _isUpdateThu = value; OnPropertyChanged(nameof(IsUpdateThu)); } }
+        public bool IsUpdateThu { get => _isUpdateThu; set => Set(ref _isUpdateThu, value); }
         private bool _isUpdateFri;
-        public bool IsUpdateFri { get { return _isUpdateFri; } set { _isUpdateFri = value; OnPropertyChanged(nameof(IsUpdateFri)); } }
+        public bool IsUpdateFri { get => _isUpdateFri; set => Set(ref _isUpdateFri, value); }
         private bool _isUpdateSat;
-        public bool IsUpdateSat { get { return _isUpdateSat; } set { _isUpdateSat = value; OnPropertyChanged(nameof(IsUpdateSat)); } }
+        public bool IsUpdateSat { get => _isUpdateSat; set => Set(ref _isUpdateSat, value); }
         private bool _isUpdateSun;
-        public bool IsUpdateSun { get { return _isUpdateSun; } set { _isUpdateSun = value; OnPropertyChanged(nameof(IsUpdateSun)); } }
+        public bool IsUpdateSun { get => _isUpdateSun; set => Set(ref _isUpdateSun, value); }
         private DateTime _updateTime;
-        public DateTime UpdateTime { get { return _updateTime; } set { _updateTime = value; OnPropertyChanged(nameof(UpdateTime)); } }
+        public DateTime UpdateTime { get => _updateTime; set => Set(ref _updateTime, value); }
         private string _centsName;
-        public string CentsName { get { return _centsName; } set { _centsName = value; OnPropertyChanged(nameof(CentsName)); } }
+        public string CentsName { get => _centsName; set => Set(ref _centsName, value); }
         private bool _isErrorRetry;
-        public bool IsErrorRetry { get { return _isErrorRetry; } set { _isErrorRetry = value; OnPropertyChanged(nameof(IsErrorRetry)); } }
+        public bool IsErrorRetry { get => _isErrorRetry; set => Set(ref _isErrorRetry, value); }
         private int _attempts;
-        public int Attempts { get { return _attempts; } set { _attempts = value; OnPropertyChanged(nameof(Attempts)); } }
+        public int Attempts { get => _attempts; set => Set(ref _attempts, value); }
         private string _interval;
-        public string Interval { get { return _interval; } set { _interval = value; OnPropertyChanged(nameof(Interval)); } }
+        public string Interval { get => _interval; set => Set(ref _interval, value); }
         private decimal _exRate;
-        public decimal ExRate { get { return _exRate; } set { _exRate = value; OnPropertyChanged(nameof(ExRate)); } }
+        public decimal ExRate { get => _exRate; set => Set(ref _exRate, value); }
         private DateTime _exTime;
-        public DateTime ExTime { get { return _exTime; } set { _exTime = value; OnPropertyChanged(nameof(ExTime)); } }
+        public DateTime ExTime { get => _exTime; set => Set(ref _exTime, value); }
     }
 
     public partial class CurrencyExcEntity : BaseEntity
     {
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private DateTime _exchangeDate;
-        public DateTime ExchangeDate { get { return _exchangeDate; } set { _exchangeDate = value; OnPropertyChanged(nameof(ExchangeDate)); } }
+        public DateTime ExchangeDate { get => _exchangeDate; set => Set(ref _exchangeDate, value); }
         private decimal _rate;
-        public decimal Rate { get { return _rate; } set { _rate = value; OnPropertyChanged(nameof(Rate)); } }
+        public decimal Rate { get => _rate; set => Set(ref _rate, value); }
         private decimal _minRate;
-        public decimal MinRate { get { return _minRate; } set { _minRate = value; OnPropertyChanged(nameof(MinRate)); } }
+        public decimal MinRate { get => _minRate; set => Set(ref _minRate, value); }
         private decimal _maxRate;
-        public decimal MaxRate { get { return _maxRate; } set { _maxRate = value; OnPropertyChanged(nameof(MaxRate)); } }
+        public decimal MaxRate { get => _maxRate; set => Set(ref _maxRate, value); }
     }
 
     public partial class CustRptEntity : BaseEntity
     {
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private string _path;
-        public string Path { get { return _path; } set { _path = value; OnPropertyChanged(nameof(Path)); } }
+        public string Path { get => _path; set => Set(ref _path, value); }
         private string _oldName;
-        public string OldName { get { return _oldName; } set { _oldName = value; OnPropertyChanged(nameof(OldName)); } }
+        public string OldName { get => _oldName; set => Set(ref _oldName, value); }
     }
 
     public partial class CustTransDTEntity : BaseEntity
     {
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _amtOwingAtTimeF;
-        public decimal AmtOwingAtTimeF { get { return _amtOwingAtTimeF; } set { _amtOwingAtTimeF = value; OnPropertyChanged(nameof(AmtOwingAtTimeF)); } }
+        public decimal AmtOwingAtTimeF { get => _amtOwingAtTimeF; set => Set(ref _amtOwingAtTimeF, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private long _custTrID;
-        public long CustTrID { get { return _custTrID; } set { _custTrID = value; OnPropertyChanged(nameof(CustTrID)); } }
+        public long CustTrID { get => _custTrID; set => Set(ref _custTrID, value); }
         private decimal _amtOwingAtTime;
-        public decimal AmtOwingAtTime { get { return _amtOwingAtTime; } set { _amtOwingAtTime = value; OnPropertyChanged(nameof(AmtOwingAtTime)); } }
+        public decimal AmtOwingAtTime { get => _amtOwingAtTime; set => Set(ref _amtOwingAtTime, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private bool _reversed;
-        public bool Reversed { get { return _reversed; } set { _reversed = value; OnPropertyChanged(nameof(Reversed)); } }
+        public bool Reversed { get => _reversed; set => Set(ref _reversed, value); }
     }
 
     public partial class CustTransEntity : BaseEntity
     {
         private int _salesOrder;
-        public int SalesOrder { get { return _salesOrder; } set { _salesOrder = value; OnPropertyChanged(nameof(SalesOrder)); } }
+        public int SalesOrder { get => _salesOrder; set => Set(ref _salesOrder, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private decimal _invAmount;
-        public decimal InvAmount { get { return _invAmount; } set { _invAmount = value; OnPropertyChanged(nameof(InvAmount)); } }
+        public decimal InvAmount { get => _invAmount; set => Set(ref _invAmount, value); }
         private decimal _invAmountF;
-        public decimal InvAmountF { get { return _invAmountF; } set { _invAmountF = value; OnPropertyChanged(nameof(InvAmountF)); } }
+        public decimal InvAmountF { get => _invAmountF; set => Set(ref _invAmountF, value); }
         private string _invDocID;
-        public string InvDocID { get { return _invDocID; } set { _invDocID = value; OnPropertyChanged(nameof(InvDocID)); } }
+        public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _invDepNumber;
-        public string InvDepNumber { get { return _invDepNumber; } set { _invDepNumber = value; OnPropertyChanged(nameof(InvDepNumber)); } }
+        public string InvDepNumber { get => _invDepNumber; set => Set(ref _invDepNumber, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private int _transTypeDT;
-        public int TransTypeDT { get { return _transTypeDT; } set { _transTypeDT = value; OnPropertyChanged(nameof(TransTypeDT)); } }
+        public int TransTypeDT { get => _transTypeDT; set => Set(ref _transTypeDT, value); }
         private string _transaction;
-        public string Transaction { get { return _transaction; } set { _transaction = value; OnPropertyChanged(nameof(Transaction)); } }
+        public string Transaction { get => _transaction; set => Set(ref _transaction, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private int _current;
-        public int Current { get { return _current; } set { _current = value; OnPropertyChanged(nameof(Current)); } }
+        public int Current { get => _current; set => Set(ref _current, value); }
         private decimal _period2Value;
-        public decimal Period2Value { get { return _period2Value; } set { _period2Value = value; OnPropertyChanged(nameof(Period2Value)); } }
+        public decimal Period2Value { get => _period2Value; set => Set(ref _period2Value, value); }
         private decimal _period3Value;
-        public decimal Period3Value { get { return _period3Value; } set { _period3Value = value; OnPropertyChanged(nameof(Period3Value)); } }
+        public decimal Period3Value { get => _period3Value; set => Set(ref _period3Value, value); }
         private decimal _period4Value;
-        public decimal Period4Value { get { return _period4Value; } set { _period4Value = value; OnPropertyChanged(nameof(Period4Value)); } }
+        public decimal Period4Value { get => _period4Value; set => Set(ref _period4Value, value); }
         private decimal _period5Value;
-        public decimal Period5Value { get { return _period5Value; } set { _period5Value = value; OnPropertyChanged(nameof(Period5Value)); } }
+        public decimal Period5Value { get => _period5Value; set => Set(ref _period5Value, value); }
         private long _custPayID;
-        public long CustPayID { get { return _custPayID; } set { _custPayID = value; OnPropertyChanged(nameof(CustPayID)); } }
+        public long CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
         private long _custTrID;
-        public long CustTrID { get { return _custTrID; } set { _custTrID = value; OnPropertyChanged(nameof(CustTrID)); } }
+        public long CustTrID { get => _custTrID; set => Set(ref _custTrID, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private DateTime _discExpires;
-        public DateTime DiscExpires { get { return _discExpires; } set { _discExpires = value; OnPropertyChanged(nameof(DiscExpires)); } }
+        public DateTime DiscExpires { get => _discExpires; set => Set(ref _discExpires, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _soNumber;
-        public string SoNumber { get { return _soNumber; } set { _soNumber = value; OnPropertyChanged(nameof(SoNumber)); } }
+        public string SoNumber { get => _soNumber; set => Set(ref _soNumber, value); }
         private bool _docReRated;
-        public bool DocReRated { get { return _docReRated; } set { _docReRated = value; OnPropertyChanged(nameof(DocReRated)); } }
+        public bool DocReRated { get => _docReRated; set => Set(ref _docReRated, value); }
         private decimal _reRateCumltveValue;
-        public decimal ReRateCumltveValue { get { return _reRateCumltveValue; } set { _reRateCumltveValue = value; OnPropertyChanged(nameof(ReRateCumltveValue)); } }
+        public decimal ReRateCumltveValue { get => _reRateCumltveValue; set => Set(ref _reRateCumltveValue, value); }
         private bool _settled;
-        public bool Settled { get { return _settled; } set { _settled = value; OnPropertyChanged(nameof(Settled)); } }
+        public bool Settled { get => _settled; set => Set(ref _settled, value); }
         private decimal _discAvail;
-        public decimal DiscAvail { get { return _discAvail; } set { _discAvail = value; OnPropertyChanged(nameof(DiscAvail)); } }
+        public decimal DiscAvail { get => _discAvail; set => Set(ref _discAvail, value); }
         private decimal _discAvailF;
-        public decimal DiscAvailF { get { return _discAvailF; } set { _discAvailF = value; OnPropertyChanged(nameof(DiscAvailF)); } }
+        public decimal DiscAvailF { get => _discAvailF; set => Set(ref _discAvailF, value); }
     }
 
     public partial class CustomSalesPersonFEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _vendName;
-        public string VendName { get { return _vendName; } set { _vendName = value; OnPropertyChanged(nameof(VendName)); } }
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private byte[] _imageFile;
-        public byte[] ImageFile { get { return _imageFile; } set { _imageFile = value; OnPropertyChanged(nameof(ImageFile)); } }
+        public byte[] ImageFile { get => _imageFile; set => Set(ref _imageFile, value); }
         private DateTime? _modified;
-        public DateTime? Modified { get { return _modified; } set { _modified = value; OnPropertyChanged(nameof(Modified)); } }
+        public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _enc;
-        public bool Enc { get { return _enc; } set { _enc = value; OnPropertyChanged(nameof(Enc)); } }
+        public bool Enc { get => _enc; set => Set(ref _enc, value); }
     }
 
     public partial class CustomSetDARemoveDocumentEntity : BaseEntity
     {
         private List<CustomDASerialNumberEntity> _serialUserDataEntity;
-        public List<CustomDASerialNumberEntity> SerialUserDataEntity { get { return _serialUserDataEntity; } set { _serialUserDataEntity = value; OnPropertyChanged(nameof(SerialUserDataEntity)); } }
+        public List<CustomDASerialNumberEntity> SerialUserDataEntity { get => _serialUserDataEntity; set => Set(ref _serialUserDataEntity, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private string _sOReasonCode;
-        public string SOReasonCode { get { return _sOReasonCode; } set { _sOReasonCode = value; OnPropertyChanged(nameof(SOReasonCode)); } }
+        public string SOReasonCode { get => _sOReasonCode; set => Set(ref _sOReasonCode, value); }
         private DateTime _docDate;
-        public DateTime DocDate { get { return _docDate; } set { _docDate = value; OnPropertyChanged(nameof(DocDate)); } }
+        public DateTime DocDate { get => _docDate; set => Set(ref _docDate, value); }
         private ObservableCollection<OrderDocDADTEntity> _gridData;
-        public ObservableCollection<OrderDocDADTEntity> GridData { get { return _gridData; } set { _gridData = value; OnPropertyChanged(nameof(GridData)); } }
+        public ObservableCollection<OrderDocDADTEntity> GridData { get => _gridData; set => Set(ref _gridData, value); }
         private string _custNumber;
-        public string CustNumber { get { return _custNumber; } set { _custNumber = value; OnPropertyChanged(nameof(CustNumber)); } }
+        public string CustNumber { get => _custNumber; set => Set(ref _custNumber, value); }
         private int _documentDepartment;
-        public int DocumentDepartment { get { return _documentDepartment; } set { _documentDepartment = value; OnPropertyChanged(nameof(DocumentDepartment)); } }
+        public int DocumentDepartment { get => _documentDepartment; set => Set(ref _documentDepartment, value); }
         private decimal _exchangeRate;
-        public decimal ExchangeRate { get { return _exchangeRate; } set { _exchangeRate = value; OnPropertyChanged(nameof(ExchangeRate)); } }
+        public decimal ExchangeRate { get => _exchangeRate; set => Set(ref _exchangeRate, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private string _custCurrencyCode;
-        public string CustCurrencyCode { get { return _custCurrencyCode; } set { _custCurrencyCode = value; OnPropertyChanged(nameof(CustCurrencyCode)); } }
+        public string CustCurrencyCode { get => _custCurrencyCode; set => Set(ref _custCurrencyCode, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private int _listInvBinExtRowId;
-        public int ListInvBinExtRowId { get { return _listInvBinExtRowId; } set { _listInvBinExtRowId = value; OnPropertyChanged(nameof(ListInvBinExtRowId)); } }
+        public int ListInvBinExtRowId { get => _listInvBinExtRowId; set => Set(ref _listInvBinExtRowId, value); }
     }
 
     public partial class CustomerAddLinkedEntity : BaseEntity
     {
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private bool _isRowChecked;
-        public bool IsRowChecked { get { return _isRowChecked; } set { _isRowChecked = value; OnPropertyChanged(nameof(IsRowChecked)); } }
+        public bool IsRowChecked { get => _isRowChecked; set => Set(ref _isRowChecked, value); }
     }
 
     public partial class CustomerAdvSearchPickerCustomEntity : BaseEntity
     {
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private DateTime? _field13;
-        public DateTime? Field13 { get { return _field13; } set { _field13 = value; OnPropertyChanged(nameof(Field13)); } }
+        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
-        public DateTime? Field14 { get { return _field14; } set { _field14 = value; OnPropertyChanged(nameof(Field14)); } }
+        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _field15;
-        public bool Field15 { get { return _field15; } set { _field15 = value; OnPropertyChanged(nameof(Field15)); } }
+        public bool Field15 { get => _field15; set => Set(ref _field15, value); }
         private bool _field16;
-        public bool Field16 { get { return _field16; } set { _field16 = value; OnPropertyChanged(nameof(Field16)); } }
+        public bool Field16 { get => _field16; set => Set(ref _field16, value); }
         private bool _field17;
-        public bool Field17 { get { return _field17; } set { _field17 = value; OnPropertyChanged(nameof(Field17)); } }
+        public bool Field17 { get => _field17; set => Set(ref _field17, value); }
         private bool _field18;
-        public bool Field18 { get { return _field18; } set { _field18 = value; OnPropertyChanged(nameof(Field18)); } }
+        public bool Field18 { get => _field18; set => Set(ref _field18, value); }
     }
 
     public partial class CustomerCatSecEntity : BaseEntity
     {
         private string _strUserName;
-        public string strUserName { get { return _strUserName; } set { _strUserName = value; OnPropertyChanged(nameof(strUserName)); } }
+        public string strUserName { get => _strUserName; set => Set(ref _strUserName, value); }
         private string _strCustCategory;
-        public string strCustCategory { get { return _strCustCategory; } set { _strCustCategory = value; OnPropertyChanged(nameof(strCustCategory)); } }
+        public string strCustCategory { get => _strCustCategory; set => Set(ref _strCustCategory, value); }
     }
 
     public partial class CustomerCategoriesEntity : BaseEntity
     {
         private string _custCategory;
-        public string CustCategory { get { return _custCategory; } set { _custCategory = value; OnPropertyChanged(nameof(CustCategory)); } }
+        public string CustCategory { get => _custCategory; set => Set(ref _custCategory, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private bool _isHP;
-        public bool IsHP { get { return _isHP; } set { _isHP = value; OnPropertyChanged(nameof(IsHP)); } }
+        public bool IsHP { get => _isHP; set => Set(ref _isHP, value); }
         private decimal _iSDefFinChrge;
-        public decimal ISDefFinChrge { get { return _iSDefFinChrge; } set { _iSDefFinChrge = value; OnPropertyChanged(nameof(ISDefFinChrge)); } }
+        public decimal ISDefFinChrge { get => _iSDefFinChrge; set => Set(ref _iSDefFinChrge, value); }
         private decimal _iSDefIns;
-        public decimal ISDefIns { get { return _iSDefIns; } set { _iSDefIns = value; OnPropertyChanged(nameof(ISDefIns)); } }
+        public decimal ISDefIns { get => _iSDefIns; set => Set(ref _iSDefIns, value); }
         private decimal _iSDefDep;
-        public decimal ISDefDep { get { return _iSDefDep; } set { _iSDefDep = value; OnPropertyChanged(nameof(ISDefDep)); } }
+        public decimal ISDefDep { get => _iSDefDep; set => Set(ref _iSDefDep, value); }
         private string _installSaleFC;
-        public string InstallSaleFC { get { return _installSaleFC; } set { _installSaleFC = value; OnPropertyChanged(nameof(InstallSaleFC)); } }
+        public string InstallSaleFC { get => _installSaleFC; set => Set(ref _installSaleFC, value); }
         private decimal _installSaleTaxCode;
-        public decimal InstallSaleTaxCode { get { return _installSaleTaxCode; } set { _installSaleTaxCode = value; OnPropertyChanged(nameof(InstallSaleTaxCode)); } }
+        public decimal InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
         private decimal? _arrPenalty;
-        public decimal? ArrPenalty { get { return _arrPenalty; } set { _arrPenalty = value; OnPropertyChanged(nameof(ArrPenalty)); } }
+        public decimal? ArrPenalty { get => _arrPenalty; set => Set(ref _arrPenalty, value); }
         private string _oldName;
-        public string OldName { get { return _oldName; } set { _oldName = value; OnPropertyChanged(nameof(OldName)); } }
+        public string OldName { get => _oldName; set => Set(ref _oldName, value); }
     }
 
     public partial class CustomerCenterEntity : BaseEntity
     {
         private string _level2;
-        public string Level2 { get { return _level2; } set { _level2 = value; OnPropertyChanged(nameof(Level2)); } }
+        public string Level2 { get => _level2; set => Set(ref _level2, value); }
         private string _level3;
-        public string Level3 { get { return _level3; } set { _level3 = value; OnPropertyChanged(nameof(Level3)); } }
+        public string Level3 { get => _level3; set => Set(ref _level3, value); }
         private string _level4;
-        public string Level4 { get { return _level4; } set { _level4 = value; OnPropertyChanged(nameof(Level4)); } }
+        public string Level4 { get => _level4; set => Set(ref _level4, value); }
         private string _level5;
-        public string Level5 { get { return _level5; } set { _level5 = value; OnPropertyChanged(nameof(Level5)); } }
+        public string Level5 { get => _level5; set => Set(ref _level5, value); }
         private string _level1;
-        public string Level1 { get { return _level1; } set { _level1 = value; OnPropertyChanged(nameof(Level1)); } }
+        public string Level1 { get => _level1; set => Set(ref _level1, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
     }
 
     public partial class CustomerContactsEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _jobTitle;
-        public string JobTitle { get { return _jobTitle; } set { _jobTitle = value; OnPropertyChanged(nameof(JobTitle)); } }
+        public string JobTitle { get => _jobTitle; set => Set(ref _jobTitle, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private string _telephone;
-        public string Telephone { get { return _telephone; } set { _telephone = value; OnPropertyChanged(nameof(Telephone)); } }
+        public string Telephone { get => _telephone; set => Set(ref _telephone, value); }
         private string _fax;
-        public string Fax { get { return _fax; } set { _fax = value; OnPropertyChanged(nameof(Fax)); } }
+        public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _facebook;
-        public string Facebook { get { return _facebook; } set { _facebook = value; OnPropertyChanged(nameof(Facebook)); } }
+        public string Facebook { get => _facebook; set => Set(ref _facebook, value); }
         private string _linkedIn;
-        public string LinkedIn { get { return _linkedIn; } set { _linkedIn = value; OnPropertyChanged(nameof(LinkedIn)); } }
+        public string LinkedIn { get => _linkedIn; set => Set(ref _linkedIn, value); }
         private string _skype;
-        public string Skype { get { return _skype; } set { _skype = value; OnPropertyChanged(nameof(Skype)); } }
+        public string Skype { get => _skype; set => Set(ref _skype, value); }
         private bool _isEdit;
-        public bool IsEdit { get { return _isEdit; } set { _isEdit = value; OnPropertyChanged(nameof(IsEdit)); } }
+        public bool IsEdit { get => _isEdit; set => Set(ref _isEdit, value); }
         private byte[] _picture;
-        public byte[] Picture { get { return _picture; } set { _picture = value; OnPropertyChanged(nameof(Picture)); } }
+        public byte[] Picture { get => _picture; set => Set(ref _picture, value); }
     }
 
     public partial class CustomerDetailEntity : BaseEntity
     {
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private int _partialBackorders;
-        public int PartialBackorders { get { return _partialBackorders; } set { _partialBackorders = value; OnPropertyChanged(nameof(PartialBackorders)); } }
+        public int PartialBackorders { get => _partialBackorders; set => Set(ref _partialBackorders, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private List<CustomerTransactionEntity> _customerTransactionsList;
-        public List<CustomerTransactionEntity> CustomerTransactionsList { get { return _customerTransactionsList; } set { _customerTransactionsList = value; OnPropertyChanged(nameof(CustomerTransactionsList)); } }
+        public List<CustomerTransactionEntity> CustomerTransactionsList { get => _customerTransactionsList; set => Set(ref _customerTransactionsList, value); }
         private List<CustomerTransactionDTEntity> _customerTransactionsDTList;
-        public List<CustomerTransactionDTEntity> CustomerTransactionsDTList { get { return _customerTransactionsDTList; } set { _customerTransactionsDTList = value; OnPropertyChanged(nameof(CustomerTransactionsDTList)); } }
+        public List<CustomerTransactionDTEntity> CustomerTransactionsDTList { get => _customerTransactionsDTList; set => Set(ref _customerTransactionsDTList, value); }
         private decimal _tradeDiscPerc;
-        public decimal TradeDiscPerc { get { return _tradeDiscPerc; } set { _tradeDiscPerc = value; OnPropertyChanged(nameof(TradeDiscPerc)); } }
+        public decimal TradeDiscPerc { get => _tradeDiscPerc; set => Set(ref _tradeDiscPerc, value); }
         private string _matrixType;
-        public string MatrixType { get { return _matrixType; } set { _matrixType = value; OnPropertyChanged(nameof(MatrixType)); } }
+        public string MatrixType { get => _matrixType; set => Set(ref _matrixType, value); }
         private List<CustomerExCustomEntity> _customerExList;
-        public List<CustomerExCustomEntity> CustomerExList { get { return _customerExList; } set { _customerExList = value; OnPropertyChanged(nameof(CustomerExList)); } }
+        public List<CustomerExCustomEntity> CustomerExList { get => _customerExList; set => Set(ref _customerExList, value); }
         private List<CustomerExCustomEntity> _customerExWTList;
-        public List<CustomerExCustomEntity> CustomerExWTList { get { return _customerExWTList; } set { _customerExWTList = value; OnPropertyChanged(nameof(CustomerExWTList)); } }
+        public List<CustomerExCustomEntity> CustomerExWTList { get => _customerExWTList; set => Set(ref _customerExWTList, value); }
         private List<CustomerLocEntity> _customerLocList;
-        public List<CustomerLocEntity> CustomerLocList { get { return _customerLocList; } set { _customerLocList = value; OnPropertyChanged(nameof(CustomerLocList)); } }
+        public List<CustomerLocEntity> CustomerLocList { get => _customerLocList; set => Set(ref _customerLocList, value); }
         private List<CustomersTEntity> _customersTList;
-        public List<CustomersTEntity> CustomersTList { get { return _customersTList; } set { _customersTList = value; OnPropertyChanged(nameof(CustomersTList)); } }
+        public List<CustomersTEntity> CustomersTList { get => _customersTList; set => Set(ref _customersTList, value); }
         private List<CustomSalesPersonFEntity> _filesList;
-        public List<CustomSalesPersonFEntity> FilesList { get { return _filesList; } set { _filesList = value; OnPropertyChanged(nameof(FilesList)); } }
+        public List<CustomSalesPersonFEntity> FilesList { get => _filesList; set => Set(ref _filesList, value); }
         private List<InvoiceDocEntity> _invoiceDocList;
-        public List<InvoiceDocEntity> InvoiceDocList { get { return _invoiceDocList; } set { _invoiceDocList = value; OnPropertyChanged(nameof(InvoiceDocList)); } }
+        public List<InvoiceDocEntity> InvoiceDocList { get => _invoiceDocList; set => Set(ref _invoiceDocList, value); }
         private List<InvCustomerEntity> _customerItemsData;
-        public List<InvCustomerEntity> CustomerItemsData { get { return _customerItemsData; } set { _customerItemsData = value; OnPropertyChanged(nameof(CustomerItemsData)); } }
+        public List<InvCustomerEntity> CustomerItemsData { get => _customerItemsData; set => Set(ref _customerItemsData, value); }
         private List<InvoiceDocEntity> _invoiceDocListCopy;
-        public List<InvoiceDocEntity> InvoiceDocListCopy { get { return _invoiceDocListCopy; } set { _invoiceDocListCopy = value; OnPropertyChanged(nameof(InvoiceDocListCopy)); } }
+        public List<InvoiceDocEntity> InvoiceDocListCopy { get => _invoiceDocListCopy; set => Set(ref _invoiceDocListCopy, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _department;
-        public string Department { get { return _department; } set { _department = value; OnPropertyChanged(nameof(Department)); } }
+        public string Department { get => _department; set => Set(ref _department, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _parentCust;
-        public string ParentCust { get { return _parentCust; } set { _parentCust = value; OnPropertyChanged(nameof(ParentCust)); } }
+        public string ParentCust { get => _parentCust; set => Set(ref _parentCust, value); }
         private bool _isExcludeFromCommission;
-        public bool IsExcludeFromCommission { get { return _isExcludeFromCommission; } set { _isExcludeFromCommission = value; OnPropertyChanged(nameof(IsExcludeFromCommission)); } }
+        public bool IsExcludeFromCommission { get => _isExcludeFromCommission; set => Set(ref _isExcludeFromCommission, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _phone;
-        public string Phone { get { return _phone; } set { _phone = value; OnPropertyChanged(nameof(Phone)); } }
+        public string Phone { get => _phone; set => Set(ref _phone, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private string _fax;
-        public string Fax { get { return _fax; } set { _fax = value; OnPropertyChanged(nameof(Fax)); } }
+        public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private string _cK;
-        public string CK { get { return _cK; } set { _cK = value; OnPropertyChanged(nameof(CK)); } }
+        public string CK { get => _cK; set => Set(ref _cK, value); }
         private int _delMethod;
-        public int DelMethod { get { return _delMethod; } set { _delMethod = value; OnPropertyChanged(nameof(DelMethod)); } }
+        public int DelMethod { get => _delMethod; set => Set(ref _delMethod, value); }
         private bool _isCreditCtrl;
-        public bool IsCreditCtrl { get { return _isCreditCtrl; } set { _isCreditCtrl = value; OnPropertyChanged(nameof(IsCreditCtrl)); } }
+        public bool IsCreditCtrl { get => _isCreditCtrl; set => Set(ref _isCreditCtrl, value); }
         private decimal _creditLimit;
-        public decimal CreditLimit { get { return _creditLimit; } set { _creditLimit = value; OnPropertyChanged(nameof(CreditLimit)); } }
+        public decimal CreditLimit { get => _creditLimit; set => Set(ref _creditLimit, value); }
         private bool _isCreditHold;
-        public bool IsCreditHold { get { return _isCreditHold; } set { _isCreditHold = value; OnPropertyChanged(nameof(IsCreditHold)); } }
+        public bool IsCreditHold { get => _isCreditHold; set => Set(ref _isCreditHold, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _contact;
-        public string Contact { get { return _contact; } set { _contact = value; OnPropertyChanged(nameof(Contact)); } }
+        public string Contact { get => _contact; set => Set(ref _contact, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private DateTime _since;
-        public DateTime Since { get { return _since; } set { _since = value; OnPropertyChanged(nameof(Since)); } }
+        public DateTime Since { get => _since; set => Set(ref _since, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _pricelist;
-        public string Pricelist { get { return _pricelist; } set { _pricelist = value; OnPropertyChanged(nameof(Pricelist)); } }
+        public string Pricelist { get => _pricelist; set => Set(ref _pricelist, value); }
         private decimal _intRate;
-        public decimal IntRate { get { return _intRate; } set { _intRate = value; OnPropertyChanged(nameof(IntRate)); } }
+        public decimal IntRate { get => _intRate; set => Set(ref _intRate, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private DateTime? _field13;
-        public DateTime? Field13 { get { return _field13; } set { _field13 = value; OnPropertyChanged(nameof(Field13)); } }
+        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
-        public DateTime? Field14 { get { return _field14; } set { _field14 = value; OnPropertyChanged(nameof(Field14)); } }
+        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _field15;
-        public bool Field15 { get { return _field15; } set { _field15 = value; OnPropertyChanged(nameof(Field15)); } }
+        public bool Field15 { get => _field15; set => Set(ref _field15, value); }
         private bool _field16;
-        public bool Field16 { get { return _field16; } set { _field16 = value; OnPropertyChanged(nameof(Field16)); } }
+        public bool Field16 { get => _field16; set => Set(ref _field16, value); }
         private bool _field17;
-        public bool Field17 { get { return _field17; } set { _field17 = value; OnPropertyChanged(nameof(Field17)); } }
+        public bool Field17 { get => _field17; set => Set(ref _field17, value); }
         private bool _field18;
-        public bool Field18 { get { return _field18; } set { _field18 = value; OnPropertyChanged(nameof(Field18)); } }
+        public bool Field18 { get => _field18; set => Set(ref _field18, value); }
         private string _facebook;
-        public string Facebook { get { return _facebook; } set { _facebook = value; OnPropertyChanged(nameof(Facebook)); } }
+        public string Facebook { get => _facebook; set => Set(ref _facebook, value); }
         private string _linkedIn;
-        public string LinkedIn { get { return _linkedIn; } set { _linkedIn = value; OnPropertyChanged(nameof(LinkedIn)); } }
+        public string LinkedIn { get => _linkedIn; set => Set(ref _linkedIn, value); }
         private string _emailInv;
-        public string EmailInv { get { return _emailInv; } set { _emailInv = value; OnPropertyChanged(nameof(EmailInv)); } }
+        public string EmailInv { get => _emailInv; set => Set(ref _emailInv, value); }
         private string _emailStat;
-        public string EmailStat { get { return _emailStat; } set { _emailStat = value; OnPropertyChanged(nameof(EmailStat)); } }
+        public string EmailStat { get => _emailStat; set => Set(ref _emailStat, value); }
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
         private string _tenderType;
-        public string TenderType { get { return _tenderType; } set { _tenderType = value; OnPropertyChanged(nameof(TenderType)); } }
+        public string TenderType { get => _tenderType; set => Set(ref _tenderType, value); }
         private decimal _creditLimitOverride;
-        public decimal CreditLimitOverride { get { return _creditLimitOverride; } set { _creditLimitOverride = value; OnPropertyChanged(nameof(CreditLimitOverride)); } }
+        public decimal CreditLimitOverride { get => _creditLimitOverride; set => Set(ref _creditLimitOverride, value); }
         private DateTime? _creditLimitExpiryDate;
-        public DateTime? CreditLimitExpiryDate { get { return _creditLimitExpiryDate; } set { _creditLimitExpiryDate = value; OnPropertyChanged(nameof(CreditLimitExpiryDate)); } }
+        public DateTime? CreditLimitExpiryDate { get => _creditLimitExpiryDate; set => Set(ref _creditLimitExpiryDate, value); }
         private bool _isWithholdTax;
-        public bool IsWithholdTax { get { return _isWithholdTax; } set { _isWithholdTax = value; OnPropertyChanged(nameof(IsWithholdTax)); } }
+        public bool IsWithholdTax { get => _isWithholdTax; set => Set(ref _isWithholdTax, value); }
         private string _withholdTaxCode;
-        public string WithholdTaxCode { get { return _withholdTaxCode; } set { _withholdTaxCode = value; OnPropertyChanged(nameof(WithholdTaxCode)); } }
+        public string WithholdTaxCode { get => _withholdTaxCode; set => Set(ref _withholdTaxCode, value); }
         private string _iNVFormDocName;
-        public string INVFormDocName { get { return _iNVFormDocName; } set { _iNVFormDocName = value; OnPropertyChanged(nameof(INVFormDocName)); } }
+        public string INVFormDocName { get => _iNVFormDocName; set => Set(ref _iNVFormDocName, value); }
         private string _oRDFormDocName;
-        public string ORDFormDocName { get { return _oRDFormDocName; } set { _oRDFormDocName = value; OnPropertyChanged(nameof(ORDFormDocName)); } }
+        public string ORDFormDocName { get => _oRDFormDocName; set => Set(ref _oRDFormDocName, value); }
         private bool _isMatrixType;
-        public bool IsMatrixType { get { return _isMatrixType; } set { _isMatrixType = value; OnPropertyChanged(nameof(IsMatrixType)); } }
+        public bool IsMatrixType { get => _isMatrixType; set => Set(ref _isMatrixType, value); }
         private string _valueBased;
-        public string ValueBased { get { return _valueBased; } set { _valueBased = value; OnPropertyChanged(nameof(ValueBased)); } }
+        public string ValueBased { get => _valueBased; set => Set(ref _valueBased, value); }
         private bool _isInvWorkflowNew;
-        public bool IsInvWorkflowNew { get { return _isInvWorkflowNew; } set { _isInvWorkflowNew = value; OnPropertyChanged(nameof(IsInvWorkflowNew)); } }
+        public bool IsInvWorkflowNew { get => _isInvWorkflowNew; set => Set(ref _isInvWorkflowNew, value); }
         private bool _isInvWorkflowDA;
-        public bool IsInvWorkflowDA { get { return _isInvWorkflowDA; } set { _isInvWorkflowDA = value; OnPropertyChanged(nameof(IsInvWorkflowDA)); } }
+        public bool IsInvWorkflowDA { get => _isInvWorkflowDA; set => Set(ref _isInvWorkflowDA, value); }
         private bool _isInvWorkflowSO;
-        public bool IsInvWorkflowSO { get { return _isInvWorkflowSO; } set { _isInvWorkflowSO = value; OnPropertyChanged(nameof(IsInvWorkflowSO)); } }
+        public bool IsInvWorkflowSO { get => _isInvWorkflowSO; set => Set(ref _isInvWorkflowSO, value); }
         private string _website;
-        public string Website { get { return _website; } set { _website = value; OnPropertyChanged(nameof(Website)); } }
+        public string Website { get => _website; set => Set(ref _website, value); }
         private string _rSTTerminalSync;
-        public string RSTTerminalSync { get { return _rSTTerminalSync; } set { _rSTTerminalSync = value; OnPropertyChanged(nameof(RSTTerminalSync)); } }
+        public string RSTTerminalSync { get => _rSTTerminalSync; set => Set(ref _rSTTerminalSync, value); }
         private string _contact2;
-        public string Contact2 { get { return _contact2; } set { _contact2 = value; OnPropertyChanged(nameof(Contact2)); } }
+        public string Contact2 { get => _contact2; set => Set(ref _contact2, value); }
         private string _suburb;
-        public string Suburb { get { return _suburb; } set { _suburb = value; OnPropertyChanged(nameof(Suburb)); } }
+        public string Suburb { get => _suburb; set => Set(ref _suburb, value); }
         private string _emailOso;
-        public string EmailOso { get { return _emailOso; } set { _emailOso = value; OnPropertyChanged(nameof(EmailOso)); } }
+        public string EmailOso { get => _emailOso; set => Set(ref _emailOso, value); }
         private int _nAPrintMethod;
-        public int NAPrintMethod { get { return _nAPrintMethod; } set { _nAPrintMethod = value; OnPropertyChanged(nameof(NAPrintMethod)); } }
+        public int NAPrintMethod { get => _nAPrintMethod; set => Set(ref _nAPrintMethod, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private List<string> _customerChildrens;
-        public List<string> CustomerChildrens { get { return _customerChildrens; } set { _customerChildrens = value; OnPropertyChanged(nameof(CustomerChildrens)); } }
+        public List<string> CustomerChildrens { get => _customerChildrens; set => Set(ref _customerChildrens, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _profitCenters;
-        public string ProfitCenters { get { return _profitCenters; } set { _profitCenters = value; OnPropertyChanged(nameof(ProfitCenters)); } }
+        public string ProfitCenters { get => _profitCenters; set => Set(ref _profitCenters, value); }
         private bool _pL_HistoryOn;
-        public bool PL_HistoryOn { get { return _pL_HistoryOn; } set { _pL_HistoryOn = value; OnPropertyChanged(nameof(PL_HistoryOn)); } }
+        public bool PL_HistoryOn { get => _pL_HistoryOn; set => Set(ref _pL_HistoryOn, value); }
         private string _currentYrStarts;
-        public string CurrentYrStarts { get { return _currentYrStarts; } set { _currentYrStarts = value; OnPropertyChanged(nameof(CurrentYrStarts)); } }
+        public string CurrentYrStarts { get => _currentYrStarts; set => Set(ref _currentYrStarts, value); }
         private string _customerInvoiceCopy;
-        public string CustomerInvoiceCopy { get { return _customerInvoiceCopy; } set { _customerInvoiceCopy = value; OnPropertyChanged(nameof(CustomerInvoiceCopy)); } }
+        public string CustomerInvoiceCopy { get => _customerInvoiceCopy; set => Set(ref _customerInvoiceCopy, value); }
         private string _oldCustomerInvoiceCopy;
-        public string OldCustomerInvoiceCopy { get { return _oldCustomerInvoiceCopy; } set { _oldCustomerInvoiceCopy = value; OnPropertyChanged(nameof(OldCustomerInvoiceCopy)); } }
+        public string OldCustomerInvoiceCopy { get => _oldCustomerInvoiceCopy; set => Set(ref _oldCustomerInvoiceCopy, value); }
         private byte[] _picture;
-        public byte[] Picture { get { return _picture; } set { _picture = value; OnPropertyChanged(nameof(Picture)); } }
+        public byte[] Picture { get => _picture; set => Set(ref _picture, value); }
         private string _oldName;
-        public string OldName { get { return _oldName; } set { _oldName = value; OnPropertyChanged(nameof(OldName)); } }
+        public string OldName { get => _oldName; set => Set(ref _oldName, value); }
         private string _newCustNameForCustomerContactTable;
-        public string NewCustNameForCustomerContactTable { get { return _newCustNameForCustomerContactTable; } set { _newCustNameForCustomerContactTable = value; OnPropertyChanged(nameof(NewCustNameForCustomerContactTable)); } }
+        public string NewCustNameForCustomerContactTable { get => _newCustNameForCustomerContactTable; set => Set(ref _newCustNameForCustomerContactTable, value); }
         private string _oldCustNameForCustomerContactTable;
-        public string OldCustNameForCustomerContactTable { get { return _oldCustNameForCustomerContactTable; } set { _oldCustNameForCustomerContactTable = value; OnPropertyChanged(nameof(OldCustNameForCustomerContactTable)); } }
+        public string OldCustNameForCustomerContactTable { get => _oldCustNameForCustomerContactTable; set => Set(ref _oldCustNameForCustomerContactTable, value); }
         private List<AuthorizeTrackingEntity> _authorizeTrackingList;
-        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get { return _authorizeTrackingList; } set { _authorizeTrackingList = value; OnPropertyChanged(nameof(AuthorizeTrackingList)); } }
-        private string _jSONSerilaize;
-        public string JSONSerilaize { get { return _jSONSerilaize; } set { _jSONSerilaize = value; OnPropertyChanged(nameof(JSONSerilaize)); } }
+        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get => _authorizeTrackingList; set => Set(ref _authorizeTrackingList, value); }
     }
 
     public partial class CustomerEntity : BaseEntity
     {
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _pricelist;
-        public string Pricelist { get { return _pricelist; } set { _pricelist = value; OnPropertyChanged(nameof(Pricelist)); } }
+        public string Pricelist { get => _pricelist; set => Set(ref _pricelist, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private decimal _balDue;
-        public decimal BalDue { get { return _balDue; } set { _balDue = value; OnPropertyChanged(nameof(BalDue)); } }
+        public decimal BalDue { get => _balDue; set => Set(ref _balDue, value); }
         private string _customerDesc;
-        public string CustomerDesc { get { return _customerDesc; } set { _customerDesc = value; OnPropertyChanged(nameof(CustomerDesc)); } }
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
         private DateTime? _creditLimitExpiryDate;
-        public DateTime? CreditLimitExpiryDate { get { return _creditLimitExpiryDate; } set { _creditLimitExpiryDate = value; OnPropertyChanged(nameof(CreditLimitExpiryDate)); } }
+        public DateTime? CreditLimitExpiryDate { get => _creditLimitExpiryDate; set => Set(ref _creditLimitExpiryDate, value); }
         private decimal _creditLimitOverride;
-        public decimal CreditLimitOverride { get { return _creditLimitOverride; } set { _creditLimitOverride = value; OnPropertyChanged(nameof(CreditLimitOverride)); } }
+        public decimal CreditLimitOverride { get => _creditLimitOverride; set => Set(ref _creditLimitOverride, value); }
         private decimal _creditLimit;
-        public decimal CreditLimit { get { return _creditLimit; } set { _creditLimit = value; OnPropertyChanged(nameof(CreditLimit)); } }
+        public decimal CreditLimit { get => _creditLimit; set => Set(ref _creditLimit, value); }
         private string _department;
-        public string Department { get { return _department; } set { _department = value; OnPropertyChanged(nameof(Department)); } }
+        public string Department { get => _department; set => Set(ref _department, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _balDueF;
-        public decimal BalDueF { get { return _balDueF; } set { _balDueF = value; OnPropertyChanged(nameof(BalDueF)); } }
+        public decimal BalDueF { get => _balDueF; set => Set(ref _balDueF, value); }
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private string _suburb;
-        public string Suburb { get { return _suburb; } set { _suburb = value; OnPropertyChanged(nameof(Suburb)); } }
+        public string Suburb { get => _suburb; set => Set(ref _suburb, value); }
         private string _valueBased;
-        public string ValueBased { get { return _valueBased; } set { _valueBased = value; OnPropertyChanged(nameof(ValueBased)); } }
+        public string ValueBased { get => _valueBased; set => Set(ref _valueBased, value); }
         private decimal _openOrders;
-        public decimal OpenOrders { get { return _openOrders; } set { _openOrders = value; OnPropertyChanged(nameof(OpenOrders)); } }
+        public decimal OpenOrders { get => _openOrders; set => Set(ref _openOrders, value); }
         private decimal _openQuotes;
-        public decimal OpenQuotes { get { return _openQuotes; } set { _openQuotes = value; OnPropertyChanged(nameof(OpenQuotes)); } }
+        public decimal OpenQuotes { get => _openQuotes; set => Set(ref _openQuotes, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private decimal _openOrdersF;
-        public decimal OpenOrdersF { get { return _openOrdersF; } set { _openOrdersF = value; OnPropertyChanged(nameof(OpenOrdersF)); } }
+        public decimal OpenOrdersF { get => _openOrdersF; set => Set(ref _openOrdersF, value); }
         private string _phone;
-        public string Phone { get { return _phone; } set { _phone = value; OnPropertyChanged(nameof(Phone)); } }
+        public string Phone { get => _phone; set => Set(ref _phone, value); }
         private string _aRAccount;
-        public string ARAccount { get { return _aRAccount; } set { _aRAccount = value; OnPropertyChanged(nameof(ARAccount)); } }
+        public string ARAccount { get => _aRAccount; set => Set(ref _aRAccount, value); }
         private string _depositAccount;
-        public string DepositAccount { get { return _depositAccount; } set { _depositAccount = value; OnPropertyChanged(nameof(DepositAccount)); } }
+        public string DepositAccount { get => _depositAccount; set => Set(ref _depositAccount, value); }
         private bool _isCreditHold;
-        public bool IsCreditHold { get { return _isCreditHold; } set { _isCreditHold = value; OnPropertyChanged(nameof(IsCreditHold)); } }
+        public bool IsCreditHold { get => _isCreditHold; set => Set(ref _isCreditHold, value); }
         private string _iNVFormDocName;
-        public string INVFormDocName { get { return _iNVFormDocName; } set { _iNVFormDocName = value; OnPropertyChanged(nameof(INVFormDocName)); } }
+        public string INVFormDocName { get => _iNVFormDocName; set => Set(ref _iNVFormDocName, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private bool _isMatrixType;
-        public bool IsMatrixType { get { return _isMatrixType; } set { _isMatrixType = value; OnPropertyChanged(nameof(IsMatrixType)); } }
+        public bool IsMatrixType { get => _isMatrixType; set => Set(ref _isMatrixType, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private bool _isCreditCtrl;
-        public bool IsCreditCtrl { get { return _isCreditCtrl; } set { _isCreditCtrl = value; OnPropertyChanged(nameof(IsCreditCtrl)); } }
+        public bool IsCreditCtrl { get => _isCreditCtrl; set => Set(ref _isCreditCtrl, value); }
         private string _oRDFormDocName;
-        public string ORDFormDocName { get { return _oRDFormDocName; } set { _oRDFormDocName = value; OnPropertyChanged(nameof(ORDFormDocName)); } }
+        public string ORDFormDocName { get => _oRDFormDocName; set => Set(ref _oRDFormDocName, value); }
         private decimal _tradeDiscPerc;
-        public decimal TradeDiscPerc { get { return _tradeDiscPerc; } set { _tradeDiscPerc = value; OnPropertyChanged(nameof(TradeDiscPerc)); } }
+        public decimal TradeDiscPerc { get => _tradeDiscPerc; set => Set(ref _tradeDiscPerc, value); }
         private string _aRDivNo;
-        public string ARDivNo { get { return _aRDivNo; } set { _aRDivNo = value; OnPropertyChanged(nameof(ARDivNo)); } }
+        public string ARDivNo { get => _aRDivNo; set => Set(ref _aRDivNo, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private int _delMethod;
-        public int DelMethod { get { return _delMethod; } set { _delMethod = value; OnPropertyChanged(nameof(DelMethod)); } }
+        public int DelMethod { get => _delMethod; set => Set(ref _delMethod, value); }
         private string _withholdTaxCode;
-        public string WithholdTaxCode { get { return _withholdTaxCode; } set { _withholdTaxCode = value; OnPropertyChanged(nameof(WithholdTaxCode)); } }
+        public string WithholdTaxCode { get => _withholdTaxCode; set => Set(ref _withholdTaxCode, value); }
         private string _kenyaCustPin;
-        public string KenyaCustPin { get { return _kenyaCustPin; } set { _kenyaCustPin = value; OnPropertyChanged(nameof(KenyaCustPin)); } }
+        public string KenyaCustPin { get => _kenyaCustPin; set => Set(ref _kenyaCustPin, value); }
         private string _matrixType;
-        public string MatrixType { get { return _matrixType; } set { _matrixType = value; OnPropertyChanged(nameof(MatrixType)); } }
+        public string MatrixType { get => _matrixType; set => Set(ref _matrixType, value); }
         private bool _isWithholdTax;
-        public bool IsWithholdTax { get { return _isWithholdTax; } set { _isWithholdTax = value; OnPropertyChanged(nameof(IsWithholdTax)); } }
+        public bool IsWithholdTax { get => _isWithholdTax; set => Set(ref _isWithholdTax, value); }
         private int _nAPrintMethod;
-        public int NAPrintMethod { get { return _nAPrintMethod; } set { _nAPrintMethod = value; OnPropertyChanged(nameof(NAPrintMethod)); } }
+        public int NAPrintMethod { get => _nAPrintMethod; set => Set(ref _nAPrintMethod, value); }
         private string _tenderType;
-        public string TenderType { get { return _tenderType; } set { _tenderType = value; OnPropertyChanged(nameof(TenderType)); } }
+        public string TenderType { get => _tenderType; set => Set(ref _tenderType, value); }
         private string _docPassword;
-        public string DocPassword { get { return _docPassword; } set { _docPassword = value; OnPropertyChanged(nameof(DocPassword)); } }
+        public string DocPassword { get => _docPassword; set => Set(ref _docPassword, value); }
         private string _eComPassword;
-        public string eComPassword { get { return _eComPassword; } set { _eComPassword = value; OnPropertyChanged(nameof(eComPassword)); } }
+        public string eComPassword { get => _eComPassword; set => Set(ref _eComPassword, value); }
         private decimal _aRAccountBalance;
-        public decimal ARAccountBalance { get { return _aRAccountBalance; } set { _aRAccountBalance = value; OnPropertyChanged(nameof(ARAccountBalance)); } }
+        public decimal ARAccountBalance { get => _aRAccountBalance; set => Set(ref _aRAccountBalance, value); }
         private decimal _depositAccountBalance;
-        public decimal DepositAccountBalance { get { return _depositAccountBalance; } set { _depositAccountBalance = value; OnPropertyChanged(nameof(DepositAccountBalance)); } }
+        public decimal DepositAccountBalance { get => _depositAccountBalance; set => Set(ref _depositAccountBalance, value); }
         private int _partialBackorders;
-        public int PartialBackorders { get { return _partialBackorders; } set { _partialBackorders = value; OnPropertyChanged(nameof(PartialBackorders)); } }
+        public int PartialBackorders { get => _partialBackorders; set => Set(ref _partialBackorders, value); }
         private string _conditionalYTDPurch;
-        public string ConditionalYTDPurch { get { return _conditionalYTDPurch; } set { _conditionalYTDPurch = value; OnPropertyChanged(nameof(ConditionalYTDPurch)); } }
+        public string ConditionalYTDPurch { get => _conditionalYTDPurch; set => Set(ref _conditionalYTDPurch, value); }
         private bool _select;
-        public bool Select { get { return _select; } set { _select = value; OnPropertyChanged(nameof(Select)); } }
+        public bool Select { get => _select; set => Set(ref _select, value); }
         private string _contact;
-        public string Contact { get { return _contact; } set { _contact = value; OnPropertyChanged(nameof(Contact)); } }
+        public string Contact { get => _contact; set => Set(ref _contact, value); }
         private decimal _yTDPurch;
-        public decimal YTDPurch { get { return _yTDPurch; } set { _yTDPurch = value; OnPropertyChanged(nameof(YTDPurch)); } }
+        public decimal YTDPurch { get => _yTDPurch; set => Set(ref _yTDPurch, value); }
         private decimal _yTDPurchF;
-        public decimal YTDPurchF { get { return _yTDPurchF; } set { _yTDPurchF = value; OnPropertyChanged(nameof(YTDPurchF)); } }
+        public decimal YTDPurchF { get => _yTDPurchF; set => Set(ref _yTDPurchF, value); }
         private string _webstoreEmail;
-        public string WebstoreEmail { get { return _webstoreEmail; } set { _webstoreEmail = value; OnPropertyChanged(nameof(WebstoreEmail)); } }
+        public string WebstoreEmail { get => _webstoreEmail; set => Set(ref _webstoreEmail, value); }
         private string _fax;
-        public string Fax { get { return _fax; } set { _fax = value; OnPropertyChanged(nameof(Fax)); } }
+        public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _emailStat;
-        public string EmailStat { get { return _emailStat; } set { _emailStat = value; OnPropertyChanged(nameof(EmailStat)); } }
+        public string EmailStat { get => _emailStat; set => Set(ref _emailStat, value); }
         private string _emailInv;
-        public string EmailInv { get { return _emailInv; } set { _emailInv = value; OnPropertyChanged(nameof(EmailInv)); } }
+        public string EmailInv { get => _emailInv; set => Set(ref _emailInv, value); }
         private DateTime _excelPricelistEndDate;
-        public DateTime ExcelPricelistEndDate { get { return _excelPricelistEndDate; } set { _excelPricelistEndDate = value; OnPropertyChanged(nameof(ExcelPricelistEndDate)); } }
+        public DateTime ExcelPricelistEndDate { get => _excelPricelistEndDate; set => Set(ref _excelPricelistEndDate, value); }
         private string _emailOso;
-        public string EmailOso { get { return _emailOso; } set { _emailOso = value; OnPropertyChanged(nameof(EmailOso)); } }
+        public string EmailOso { get => _emailOso; set => Set(ref _emailOso, value); }
         private string _contact2;
-        public string Contact2 { get { return _contact2; } set { _contact2 = value; OnPropertyChanged(nameof(Contact2)); } }
+        public string Contact2 { get => _contact2; set => Set(ref _contact2, value); }
         private bool _isHP;
-        public bool IsHP { get { return _isHP; } set { _isHP = value; OnPropertyChanged(nameof(IsHP)); } }
+        public bool IsHP { get => _isHP; set => Set(ref _isHP, value); }
         private bool _home;
-        public bool Home { get { return _home; } set { _home = value; OnPropertyChanged(nameof(Home)); } }
+        public bool Home { get => _home; set => Set(ref _home, value); }
         private string _conditionalOpenOrders;
-        public string ConditionalOpenOrders { get { return _conditionalOpenOrders; } set { _conditionalOpenOrders = value; OnPropertyChanged(nameof(ConditionalOpenOrders)); } }
+        public string ConditionalOpenOrders { get => _conditionalOpenOrders; set => Set(ref _conditionalOpenOrders, value); }
         private string _conditionalBalDue;
-        public string ConditionalBalDue { get { return _conditionalBalDue; } set { _conditionalBalDue = value; OnPropertyChanged(nameof(ConditionalBalDue)); } }
+        public string ConditionalBalDue { get => _conditionalBalDue; set => Set(ref _conditionalBalDue, value); }
         private bool _isExclCommission;
-        public bool IsExclCommission { get { return _isExclCommission; } set { _isExclCommission = value; OnPropertyChanged(nameof(IsExclCommission)); } }
+        public bool IsExclCommission { get => _isExclCommission; set => Set(ref _isExclCommission, value); }
         private byte[] _picture;
-        public byte[] Picture { get { return _picture; } set { _picture = value; OnPropertyChanged(nameof(Picture)); } }
+        public byte[] Picture { get => _picture; set => Set(ref _picture, value); }
         private bool _isCustExclCommission;
-        public bool IsCustExclCommission { get { return _isCustExclCommission; } set { _isCustExclCommission = value; OnPropertyChanged(nameof(IsCustExclCommission)); } }
+        public bool IsCustExclCommission { get => _isCustExclCommission; set => Set(ref _isCustExclCommission, value); }
         private bool _isInvWorkflowDA;
-        public bool IsInvWorkflowDA { get { return _isInvWorkflowDA; } set { _isInvWorkflowDA = value; OnPropertyChanged(nameof(IsInvWorkflowDA)); } }
+        public bool IsInvWorkflowDA { get => _isInvWorkflowDA; set => Set(ref _isInvWorkflowDA, value); }
         private string _formsSetsID;
-        public string FormsSetsID { get { return _formsSetsID; } set { _formsSetsID = value; OnPropertyChanged(nameof(FormsSetsID)); } }
+        public string FormsSetsID { get => _formsSetsID; set => Set(ref _formsSetsID, value); }
         private string _cK;
-        public string CK { get { return _cK; } set { _cK = value; OnPropertyChanged(nameof(CK)); } }
+        public string CK { get => _cK; set => Set(ref _cK, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private DateTime _updated;
-        public DateTime Updated { get { return _updated; } set { _updated = value; OnPropertyChanged(nameof(Updated)); } }
+        public DateTime Updated { get => _updated; set => Set(ref _updated, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private DateTime _since;
-        public DateTime Since { get { return _since; } set { _since = value; OnPropertyChanged(nameof(Since)); } }
+        public DateTime Since { get => _since; set => Set(ref _since, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private decimal _intRate;
-        public decimal IntRate { get { return _intRate; } set { _intRate = value; OnPropertyChanged(nameof(IntRate)); } }
+        public decimal IntRate { get => _intRate; set => Set(ref _intRate, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
         private string _website;
-        public string Website { get { return _website; } set { _website = value; OnPropertyChanged(nameof(Website)); } }
+        public string Website { get => _website; set => Set(ref _website, value); }
         private string _parentCust;
-        public string ParentCust { get { return _parentCust; } set { _parentCust = value; OnPropertyChanged(nameof(ParentCust)); } }
+        public string ParentCust { get => _parentCust; set => Set(ref _parentCust, value); }
         private DateTime _aRJournalDate;
-        public DateTime ARJournalDate { get { return _aRJournalDate; } set { _aRJournalDate = value; OnPropertyChanged(nameof(ARJournalDate)); } }
+        public DateTime ARJournalDate { get => _aRJournalDate; set => Set(ref _aRJournalDate, value); }
         private DateTime _depositJournalDate;
-        public DateTime DepositJournalDate { get { return _depositJournalDate; } set { _depositJournalDate = value; OnPropertyChanged(nameof(DepositJournalDate)); } }
+        public DateTime DepositJournalDate { get => _depositJournalDate; set => Set(ref _depositJournalDate, value); }
         private bool _isSynctwebstore;
-        public bool IsSynctwebstore { get { return _isSynctwebstore; } set { _isSynctwebstore = value; OnPropertyChanged(nameof(IsSynctwebstore)); } }
+        public bool IsSynctwebstore { get => _isSynctwebstore; set => Set(ref _isSynctwebstore, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private string _currentUser;
-        public string CurrentUser { get { return _currentUser; } set { _currentUser = value; OnPropertyChanged(nameof(CurrentUser)); } }
+        public string CurrentUser { get => _currentUser; set => Set(ref _currentUser, value); }
         private string _currencySymbol;
-        public string CurrencySymbol { get { return _currencySymbol; } set { _currencySymbol = value; OnPropertyChanged(nameof(CurrencySymbol)); } }
+        public string CurrencySymbol { get => _currencySymbol; set => Set(ref _currencySymbol, value); }
         private string _customerNo;
-        public string CustomerNo { get { return _customerNo; } set { _customerNo = value; OnPropertyChanged(nameof(CustomerNo)); } }
+        public string CustomerNo { get => _customerNo; set => Set(ref _customerNo, value); }
         private string _address1;
-        public string Address1 { get { return _address1; } set { _address1 = value; OnPropertyChanged(nameof(Address1)); } }
+        public string Address1 { get => _address1; set => Set(ref _address1, value); }
         private string _address2;
-        public string Address2 { get { return _address2; } set { _address2 = value; OnPropertyChanged(nameof(Address2)); } }
+        public string Address2 { get => _address2; set => Set(ref _address2, value); }
         private string _stateOrProvince;
-        public string StateOrProvince { get { return _stateOrProvince; } set { _stateOrProvince = value; OnPropertyChanged(nameof(StateOrProvince)); } }
+        public string StateOrProvince { get => _stateOrProvince; set => Set(ref _stateOrProvince, value); }
         private string _zipCode;
-        public string ZipCode { get { return _zipCode; } set { _zipCode = value; OnPropertyChanged(nameof(ZipCode)); } }
+        public string ZipCode { get => _zipCode; set => Set(ref _zipCode, value); }
         private string _phoneNum;
-        public string PhoneNum { get { return _phoneNum; } set { _phoneNum = value; OnPropertyChanged(nameof(PhoneNum)); } }
+        public string PhoneNum { get => _phoneNum; set => Set(ref _phoneNum, value); }
         private string _faxNumber;
-        public string FaxNumber { get { return _faxNumber; } set { _faxNumber = value; OnPropertyChanged(nameof(FaxNumber)); } }
+        public string FaxNumber { get => _faxNumber; set => Set(ref _faxNumber, value); }
         private bool _isInvWorkflowNew;
-        public bool IsInvWorkflowNew { get { return _isInvWorkflowNew; } set { _isInvWorkflowNew = value; OnPropertyChanged(nameof(IsInvWorkflowNew)); } }
+        public bool IsInvWorkflowNew { get => _isInvWorkflowNew; set => Set(ref _isInvWorkflowNew, value); }
         private bool _isInvWorkflowSO;
-        public bool IsInvWorkflowSO { get { return _isInvWorkflowSO; } set { _isInvWorkflowSO = value; OnPropertyChanged(nameof(IsInvWorkflowSO)); } }
+        public bool IsInvWorkflowSO { get => _isInvWorkflowSO; set => Set(ref _isInvWorkflowSO, value); }
         private string _rSTTerminalSync;
-        public string RSTTerminalSync { get { return _rSTTerminalSync; } set { _rSTTerminalSync = value; OnPropertyChanged(nameof(RSTTerminalSync)); } }
+        public string RSTTerminalSync { get => _rSTTerminalSync; set => Set(ref _rSTTerminalSync, value); }
         private DateTime? _field13;
-        public DateTime? Field13 { get { return _field13; } set { _field13 = value; OnPropertyChanged(nameof(Field13)); } }
+        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
-        public DateTime? Field14 { get { return _field14; } set { _field14 = value; OnPropertyChanged(nameof(Field14)); } }
+        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _field15;
-        public bool Field15 { get { return _field15; } set { _field15 = value; OnPropertyChanged(nameof(Field15)); } }
+        public bool Field15 { get => _field15; set => Set(ref _field15, value); }
         private bool _field16;
-        public bool Field16 { get { return _field16; } set { _field16 = value; OnPropertyChanged(nameof(Field16)); } }
+        public bool Field16 { get => _field16; set => Set(ref _field16, value); }
         private bool _field17;
-        public bool Field17 { get { return _field17; } set { _field17 = value; OnPropertyChanged(nameof(Field17)); } }
+        public bool Field17 { get => _field17; set => Set(ref _field17, value); }
         private bool _field18;
-        public bool Field18 { get { return _field18; } set { _field18 = value; OnPropertyChanged(nameof(Field18)); } }
+        public bool Field18 { get => _field18; set => Set(ref _field18, value); }
         private string _faceBook;
-        public string FaceBook { get { return _faceBook; } set { _faceBook = value; OnPropertyChanged(nameof(FaceBook)); } }
+        public string FaceBook { get => _faceBook; set => Set(ref _faceBook, value); }
         private string _linkedIn;
-        public string LinkedIn { get { return _linkedIn; } set { _linkedIn = value; OnPropertyChanged(nameof(LinkedIn)); } }
+        public string LinkedIn { get => _linkedIn; set => Set(ref _linkedIn, value); }
         private string _documentNo;
-        public string DocumentNo { get { return _documentNo; } set { _documentNo = value; OnPropertyChanged(nameof(DocumentNo)); } }
+        public string DocumentNo { get => _documentNo; set => Set(ref _documentNo, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class CustomerExCustomEntity : BaseEntity
     {
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _taxName;
-        public string TaxName { get { return _taxName; } set { _taxName = value; OnPropertyChanged(nameof(TaxName)); } }
+        public string TaxName { get => _taxName; set => Set(ref _taxName, value); }
     }
 
     public partial class CustomerInvoice : BaseEntity
     {
         private DateTime _invoiceDate;
-        public DateTime InvoiceDate { get { return _invoiceDate; } set { _invoiceDate = value; OnPropertyChanged(nameof(InvoiceDate)); } }
+        public DateTime InvoiceDate { get => _invoiceDate; set => Set(ref _invoiceDate, value); }
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _invoiceDocNumber;
-        public string InvoiceDocNumber { get { return _invoiceDocNumber; } set { _invoiceDocNumber = value; OnPropertyChanged(nameof(InvoiceDocNumber)); } }
+        public string InvoiceDocNumber { get => _invoiceDocNumber; set => Set(ref _invoiceDocNumber, value); }
     }
 
     public partial class CustomerItemEntity : BaseEntity
@@ -3200,254 +3198,254 @@ namespace Palladium.Entities
     public partial class CustomerLocEntity : BaseEntity
     {
         private string _locationName;
-        public string LocationName { get { return _locationName; } set { _locationName = value; OnPropertyChanged(nameof(LocationName)); } }
+        public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private decimal _distance;
-        public decimal Distance { get { return _distance; } set { _distance = value; OnPropertyChanged(nameof(Distance)); } }
+        public decimal Distance { get => _distance; set => Set(ref _distance, value); }
         private string _delRouteCode;
-        public string DelRouteCode { get { return _delRouteCode; } set { _delRouteCode = value; OnPropertyChanged(nameof(DelRouteCode)); } }
+        public string DelRouteCode { get => _delRouteCode; set => Set(ref _delRouteCode, value); }
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
     }
 
     public partial class CustomerMarketingEntity : BaseEntity
     {
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _cellNumber;
-        public string CellNumber { get { return _cellNumber; } set { _cellNumber = value; OnPropertyChanged(nameof(CellNumber)); } }
+        public string CellNumber { get => _cellNumber; set => Set(ref _cellNumber, value); }
     }
 
     public partial class CustomerMasterEntity : BaseEntity
     {
         private decimal _balance;
-        public decimal Balance { get { return _balance; } set { _balance = value; OnPropertyChanged(nameof(Balance)); } }
+        public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private decimal _cBalance;
-        public decimal CBalance { get { return _cBalance; } set { _cBalance = value; OnPropertyChanged(nameof(CBalance)); } }
+        public decimal CBalance { get => _cBalance; set => Set(ref _cBalance, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
     }
 
     public partial class CustomerOIEntity : BaseEntity
     {
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private bool _cOD;
-        public bool COD { get { return _cOD; } set { _cOD = value; OnPropertyChanged(nameof(COD)); } }
+        public bool COD { get => _cOD; set => Set(ref _cOD, value); }
     }
 
     public partial class CustomerPayEntity : BaseEntity
     {
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _bankAcct;
-        public string BankAcct { get { return _bankAcct; } set { _bankAcct = value; OnPropertyChanged(nameof(BankAcct)); } }
+        public string BankAcct { get => _bankAcct; set => Set(ref _bankAcct, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _source;
-        public string Source { get { return _source; } set { _source = value; OnPropertyChanged(nameof(Source)); } }
+        public string Source { get => _source; set => Set(ref _source, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private string _payByStr;
-        public string PayByStr { get { return _payByStr; } set { _payByStr = value; OnPropertyChanged(nameof(PayByStr)); } }
+        public string PayByStr { get => _payByStr; set => Set(ref _payByStr, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
         private decimal _depositF;
-        public decimal DepositF { get { return _depositF; } set { _depositF = value; OnPropertyChanged(nameof(DepositF)); } }
+        public decimal DepositF { get => _depositF; set => Set(ref _depositF, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _deposit;
-        public decimal Deposit { get { return _deposit; } set { _deposit = value; OnPropertyChanged(nameof(Deposit)); } }
+        public decimal Deposit { get => _deposit; set => Set(ref _deposit, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private string _bankCurrency;
-        public string BankCurrency { get { return _bankCurrency; } set { _bankCurrency = value; OnPropertyChanged(nameof(BankCurrency)); } }
+        public string BankCurrency { get => _bankCurrency; set => Set(ref _bankCurrency, value); }
         private bool _isForeignBank;
-        public bool IsForeignBank { get { return _isForeignBank; } set { _isForeignBank = value; OnPropertyChanged(nameof(IsForeignBank)); } }
+        public bool IsForeignBank { get => _isForeignBank; set => Set(ref _isForeignBank, value); }
         private decimal _bankExchange;
-        public decimal BankExchange { get { return _bankExchange; } set { _bankExchange = value; OnPropertyChanged(nameof(BankExchange)); } }
+        public decimal BankExchange { get => _bankExchange; set => Set(ref _bankExchange, value); }
         private decimal _bankAmountF;
-        public decimal BankAmountF { get { return _bankAmountF; } set { _bankAmountF = value; OnPropertyChanged(nameof(BankAmountF)); } }
+        public decimal BankAmountF { get => _bankAmountF; set => Set(ref _bankAmountF, value); }
         private decimal _bankAmount;
-        public decimal BankAmount { get { return _bankAmount; } set { _bankAmount = value; OnPropertyChanged(nameof(BankAmount)); } }
+        public decimal BankAmount { get => _bankAmount; set => Set(ref _bankAmount, value); }
         private string _wHTaxCode;
-        public string WHTaxCode { get { return _wHTaxCode; } set { _wHTaxCode = value; OnPropertyChanged(nameof(WHTaxCode)); } }
+        public string WHTaxCode { get => _wHTaxCode; set => Set(ref _wHTaxCode, value); }
         private decimal _wHPerc;
-        public decimal WHPerc { get { return _wHPerc; } set { _wHPerc = value; OnPropertyChanged(nameof(WHPerc)); } }
+        public decimal WHPerc { get => _wHPerc; set => Set(ref _wHPerc, value); }
         private decimal _wHAmt;
-        public decimal WHAmt { get { return _wHAmt; } set { _wHAmt = value; OnPropertyChanged(nameof(WHAmt)); } }
+        public decimal WHAmt { get => _wHAmt; set => Set(ref _wHAmt, value); }
         private decimal _wHAmtF;
-        public decimal WHAmtF { get { return _wHAmtF; } set { _wHAmtF = value; OnPropertyChanged(nameof(WHAmtF)); } }
+        public decimal WHAmtF { get => _wHAmtF; set => Set(ref _wHAmtF, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private bool _isPrinted;
-        public bool IsPrinted { get { return _isPrinted; } set { _isPrinted = value; OnPropertyChanged(nameof(IsPrinted)); } }
+        public bool IsPrinted { get => _isPrinted; set => Set(ref _isPrinted, value); }
     }
 
     public partial class CustomerTradingTimesEntity : BaseEntity
     {
         private bool _isEnabled;
-        public bool IsEnabled { get { return _isEnabled; } set { _isEnabled = value; OnPropertyChanged(nameof(IsEnabled)); } }
+        public bool IsEnabled { get => _isEnabled; set => Set(ref _isEnabled, value); }
         private string _day;
-        public string Day { get { return _day; } set { _day = value; OnPropertyChanged(nameof(Day)); } }
+        public string Day { get => _day; set => Set(ref _day, value); }
         private DateTime _tfrom;
-        public DateTime Tfrom { get { return _tfrom; } set { _tfrom = value; OnPropertyChanged(nameof(Tfrom)); } }
+        public DateTime Tfrom { get => _tfrom; set => Set(ref _tfrom, value); }
         private DateTime _tto;
-        public DateTime Tto { get { return _tto; } set { _tto = value; OnPropertyChanged(nameof(Tto)); } }
+        public DateTime Tto { get => _tto; set => Set(ref _tto, value); }
         private DateTime _fromTime;
-        public DateTime FromTime { get { return _fromTime; } set { _fromTime = value; OnPropertyChanged(nameof(FromTime)); } }
+        public DateTime FromTime { get => _fromTime; set => Set(ref _fromTime, value); }
         private DateTime _toTime;
-        public DateTime ToTime { get { return _toTime; } set { _toTime = value; OnPropertyChanged(nameof(ToTime)); } }
+        public DateTime ToTime { get => _toTime; set => Set(ref _toTime, value); }
         private string _enqType;
-        public string EnqType { get { return _enqType; } set { _enqType = value; OnPropertyChanged(nameof(EnqType)); } }
+        public string EnqType { get => _enqType; set => Set(ref _enqType, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
     }
 
     public partial class CustomerTransactionDTEntity : BaseEntity
     {
         private decimal _amtOwingAtTime;
-        public decimal AmtOwingAtTime { get { return _amtOwingAtTime; } set { _amtOwingAtTime = value; OnPropertyChanged(nameof(AmtOwingAtTime)); } }
+        public decimal AmtOwingAtTime { get => _amtOwingAtTime; set => Set(ref _amtOwingAtTime, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private long _custPayID;
-        public long CustPayID { get { return _custPayID; } set { _custPayID = value; OnPropertyChanged(nameof(CustPayID)); } }
+        public long CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private bool _reversed;
-        public bool Reversed { get { return _reversed; } set { _reversed = value; OnPropertyChanged(nameof(Reversed)); } }
+        public bool Reversed { get => _reversed; set => Set(ref _reversed, value); }
     }
 
     public partial class CustomerTransactionEntity : BaseEntity
     {
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private int _imageIndex;
-        public int ImageIndex { get { return _imageIndex; } set { _imageIndex = value; OnPropertyChanged(nameof(ImageIndex)); } }
+        public int ImageIndex { get => _imageIndex; set => Set(ref _imageIndex, value); }
         private decimal _invAmountF;
-        public decimal InvAmountF { get { return _invAmountF; } set { _invAmountF = value; OnPropertyChanged(nameof(InvAmountF)); } }
+        public decimal InvAmountF { get => _invAmountF; set => Set(ref _invAmountF, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _discAvail;
-        public decimal DiscAvail { get { return _discAvail; } set { _discAvail = value; OnPropertyChanged(nameof(DiscAvail)); } }
+        public decimal DiscAvail { get => _discAvail; set => Set(ref _discAvail, value); }
         private decimal _discAvailF;
-        public decimal DiscAvailF { get { return _discAvailF; } set { _discAvailF = value; OnPropertyChanged(nameof(DiscAvailF)); } }
+        public decimal DiscAvailF { get => _discAvailF; set => Set(ref _discAvailF, value); }
         private DateTime _discExpires;
-        public DateTime DiscExpires { get { return _discExpires; } set { _discExpires = value; OnPropertyChanged(nameof(DiscExpires)); } }
+        public DateTime DiscExpires { get => _discExpires; set => Set(ref _discExpires, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private string _custID;
-        public string CustID { get { return _custID; } set { _custID = value; OnPropertyChanged(nameof(CustID)); } }
+        public string CustID { get => _custID; set => Set(ref _custID, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _invDocID;
-        public string InvDocID { get { return _invDocID; } set { _invDocID = value; OnPropertyChanged(nameof(InvDocID)); } }
+        public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _invDepNumber;
-        public string InvDepNumber { get { return _invDepNumber; } set { _invDepNumber = value; OnPropertyChanged(nameof(InvDepNumber)); } }
+        public string InvDepNumber { get => _invDepNumber; set => Set(ref _invDepNumber, value); }
         private string _soNumber;
-        public string SoNumber { get { return _soNumber; } set { _soNumber = value; OnPropertyChanged(nameof(SoNumber)); } }
+        public string SoNumber { get => _soNumber; set => Set(ref _soNumber, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private decimal _invAmount;
-        public decimal InvAmount { get { return _invAmount; } set { _invAmount = value; OnPropertyChanged(nameof(InvAmount)); } }
+        public decimal InvAmount { get => _invAmount; set => Set(ref _invAmount, value); }
         private bool _isDocReRated;
-        public bool IsDocReRated { get { return _isDocReRated; } set { _isDocReRated = value; OnPropertyChanged(nameof(IsDocReRated)); } }
+        public bool IsDocReRated { get => _isDocReRated; set => Set(ref _isDocReRated, value); }
         private string _reRated;
-        public string ReRated { get { return _reRated; } set { _reRated = value; OnPropertyChanged(nameof(ReRated)); } }
+        public string ReRated { get => _reRated; set => Set(ref _reRated, value); }
         private decimal _reRateCumltveValue;
-        public decimal ReRateCumltveValue { get { return _reRateCumltveValue; } set { _reRateCumltveValue = value; OnPropertyChanged(nameof(ReRateCumltveValue)); } }
+        public decimal ReRateCumltveValue { get => _reRateCumltveValue; set => Set(ref _reRateCumltveValue, value); }
         private bool _isSettled;
-        public bool IsSettled { get { return _isSettled; } set { _isSettled = value; OnPropertyChanged(nameof(IsSettled)); } }
+        public bool IsSettled { get => _isSettled; set => Set(ref _isSettled, value); }
         private string _jEDocID;
-        public string JEDocID { get { return _jEDocID; } set { _jEDocID = value; OnPropertyChanged(nameof(JEDocID)); } }
+        public string JEDocID { get => _jEDocID; set => Set(ref _jEDocID, value); }
         private string _ordDocID;
-        public string OrdDocID { get { return _ordDocID; } set { _ordDocID = value; OnPropertyChanged(nameof(OrdDocID)); } }
+        public string OrdDocID { get => _ordDocID; set => Set(ref _ordDocID, value); }
         private decimal _customInvAmount;
-        public decimal CustomInvAmount { get { return _customInvAmount; } set { _customInvAmount = value; OnPropertyChanged(nameof(CustomInvAmount)); } }
+        public decimal CustomInvAmount { get => _customInvAmount; set => Set(ref _customInvAmount, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private DateTime _intDate;
-        public DateTime IntDate { get { return _intDate; } set { _intDate = value; OnPropertyChanged(nameof(IntDate)); } }
+        public DateTime IntDate { get => _intDate; set => Set(ref _intDate, value); }
     }
 
     public partial class CustomersTEntity : BaseEntity
     {
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
     }
 }

@@ -30,161 +30,161 @@ namespace Palladium.Entities
     public partial class DAHelperEntity : BaseEntity
     {
         private bool _isAdjusting;
-        public bool IsAdjusting { get { return _isAdjusting; } set { _isAdjusting = value; OnPropertyChanged(nameof(IsAdjusting)); } }
+        public bool IsAdjusting { get => _isAdjusting; set => Set(ref _isAdjusting, value); }
         private bool _isProjNotAllocAll;
-        public bool isProjNotAllocAll { get { return _isProjNotAllocAll; } set { _isProjNotAllocAll = value; OnPropertyChanged(nameof(isProjNotAllocAll)); } }
+        public bool isProjNotAllocAll { get => _isProjNotAllocAll; set => Set(ref _isProjNotAllocAll, value); }
         private string _tempGuid;
-        public string TempGuid { get { return _tempGuid; } set { _tempGuid = value; OnPropertyChanged(nameof(TempGuid)); } }
+        public string TempGuid { get => _tempGuid; set => Set(ref _tempGuid, value); }
         private string _pODGuid;
-        public string PODGuid { get { return _pODGuid; } set { _pODGuid = value; OnPropertyChanged(nameof(PODGuid)); } }
+        public string PODGuid { get => _pODGuid; set => Set(ref _pODGuid, value); }
         private string _exceptionData;
-        public string ExceptionData { get { return _exceptionData; } set { _exceptionData = value; OnPropertyChanged(nameof(ExceptionData)); } }
+        public string ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
         private DateTime _adjJournalDate;
-        public DateTime AdjJournalDate { get { return _adjJournalDate; } set { _adjJournalDate = value; OnPropertyChanged(nameof(AdjJournalDate)); } }
+        public DateTime AdjJournalDate { get => _adjJournalDate; set => Set(ref _adjJournalDate, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private string _customerCurrencyCode;
-        public string CustomerCurrencyCode { get { return _customerCurrencyCode; } set { _customerCurrencyCode = value; OnPropertyChanged(nameof(CustomerCurrencyCode)); } }
+        public string CustomerCurrencyCode { get => _customerCurrencyCode; set => Set(ref _customerCurrencyCode, value); }
         private decimal _exchangeRate;
-        public decimal ExchangeRate { get { return _exchangeRate; } set { _exchangeRate = value; OnPropertyChanged(nameof(ExchangeRate)); } }
+        public decimal ExchangeRate { get => _exchangeRate; set => Set(ref _exchangeRate, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _custNumber;
-        public string CustNumber { get { return _custNumber; } set { _custNumber = value; OnPropertyChanged(nameof(CustNumber)); } }
+        public string CustNumber { get => _custNumber; set => Set(ref _custNumber, value); }
         private long _jourID;
-        public long JourID { get { return _jourID; } set { _jourID = value; OnPropertyChanged(nameof(JourID)); } }
+        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
         private bool _pL_NonIntegratedStock;
-        public bool PL_NonIntegratedStock { get { return _pL_NonIntegratedStock; } set { _pL_NonIntegratedStock = value; OnPropertyChanged(nameof(PL_NonIntegratedStock)); } }
+        public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _serialNumberAdjusts;
-        public string SerialNumberAdjusts { get { return _serialNumberAdjusts; } set { _serialNumberAdjusts = value; OnPropertyChanged(nameof(SerialNumberAdjusts)); } }
+        public string SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
         private int _adjJournalID;
-        public int AdjJournalID { get { return _adjJournalID; } set { _adjJournalID = value; OnPropertyChanged(nameof(AdjJournalID)); } }
+        public int AdjJournalID { get => _adjJournalID; set => Set(ref _adjJournalID, value); }
         private DateTime _docDate;
-        public DateTime DocDate { get { return _docDate; } set { _docDate = value; OnPropertyChanged(nameof(DocDate)); } }
+        public DateTime DocDate { get => _docDate; set => Set(ref _docDate, value); }
         private ObservableCollection<OrderDocDADTEntity> _orderDocDADTData;
-        public ObservableCollection<OrderDocDADTEntity> OrderDocDADTData { get { return _orderDocDADTData; } set { _orderDocDADTData = value; OnPropertyChanged(nameof(OrderDocDADTData)); } }
+        public ObservableCollection<OrderDocDADTEntity> OrderDocDADTData { get => _orderDocDADTData; set => Set(ref _orderDocDADTData, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _customerInfo;
-        public string CustomerInfo { get { return _customerInfo; } set { _customerInfo = value; OnPropertyChanged(nameof(CustomerInfo)); } }
+        public string CustomerInfo { get => _customerInfo; set => Set(ref _customerInfo, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private decimal _discountPerc;
-        public decimal DiscountPerc { get { return _discountPerc; } set { _discountPerc = value; OnPropertyChanged(nameof(DiscountPerc)); } }
+        public decimal DiscountPerc { get => _discountPerc; set => Set(ref _discountPerc, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private decimal _discAmt;
-        public decimal DiscAmt { get { return _discAmt; } set { _discAmt = value; OnPropertyChanged(nameof(DiscAmt)); } }
+        public decimal DiscAmt { get => _discAmt; set => Set(ref _discAmt, value); }
         private decimal _deliveryCost;
-        public decimal DeliveryCost { get { return _deliveryCost; } set { _deliveryCost = value; OnPropertyChanged(nameof(DeliveryCost)); } }
+        public decimal DeliveryCost { get => _deliveryCost; set => Set(ref _deliveryCost, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _discount;
-        public decimal Discount { get { return _discount; } set { _discount = value; OnPropertyChanged(nameof(Discount)); } }
+        public decimal Discount { get => _discount; set => Set(ref _discount, value); }
         private string _sONumber;
-        public string SONumber { get { return _sONumber; } set { _sONumber = value; OnPropertyChanged(nameof(SONumber)); } }
+        public string SONumber { get => _sONumber; set => Set(ref _sONumber, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private bool _pL_DepartmentsEnabled;
-        public bool PL_DepartmentsEnabled { get { return _pL_DepartmentsEnabled; } set { _pL_DepartmentsEnabled = value; OnPropertyChanged(nameof(PL_DepartmentsEnabled)); } }
+        public bool PL_DepartmentsEnabled { get => _pL_DepartmentsEnabled; set => Set(ref _pL_DepartmentsEnabled, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private DateTime? _field13;
-        public DateTime? Field13 { get { return _field13; } set { _field13 = value; OnPropertyChanged(nameof(Field13)); } }
+        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
-        public DateTime? Field14 { get { return _field14; } set { _field14 = value; OnPropertyChanged(nameof(Field14)); } }
+        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
         private string _subFormatted;
-        public string SubFormatted { get { return _subFormatted; } set { _subFormatted = value; OnPropertyChanged(nameof(SubFormatted)); } }
+        public string SubFormatted { get => _subFormatted; set => Set(ref _subFormatted, value); }
         private string _discountFormatted;
-        public string DiscountFormatted { get { return _discountFormatted; } set { _discountFormatted = value; OnPropertyChanged(nameof(DiscountFormatted)); } }
+        public string DiscountFormatted { get => _discountFormatted; set => Set(ref _discountFormatted, value); }
         private string _vATFormatted;
-        public string VATFormatted { get { return _vATFormatted; } set { _vATFormatted = value; OnPropertyChanged(nameof(VATFormatted)); } }
+        public string VATFormatted { get => _vATFormatted; set => Set(ref _vATFormatted, value); }
         private string _totalFormatted;
-        public string TotalFormatted { get { return _totalFormatted; } set { _totalFormatted = value; OnPropertyChanged(nameof(TotalFormatted)); } }
+        public string TotalFormatted { get => _totalFormatted; set => Set(ref _totalFormatted, value); }
         private string _deliveryCostFormatted;
-        public string DeliveryCostFormatted { get { return _deliveryCostFormatted; } set { _deliveryCostFormatted = value; OnPropertyChanged(nameof(DeliveryCostFormatted)); } }
+        public string DeliveryCostFormatted { get => _deliveryCostFormatted; set => Set(ref _deliveryCostFormatted, value); }
         private string _ordFQDocID;
-        public string OrdFQDocID { get { return _ordFQDocID; } set { _ordFQDocID = value; OnPropertyChanged(nameof(OrdFQDocID)); } }
+        public string OrdFQDocID { get => _ordFQDocID; set => Set(ref _ordFQDocID, value); }
         private string _statusTypeCode;
-        public string StatusTypeCode { get { return _statusTypeCode; } set { _statusTypeCode = value; OnPropertyChanged(nameof(StatusTypeCode)); } }
+        public string StatusTypeCode { get => _statusTypeCode; set => Set(ref _statusTypeCode, value); }
         private bool _isBookmark;
-        public bool IsBookmark { get { return _isBookmark; } set { _isBookmark = value; OnPropertyChanged(nameof(IsBookmark)); } }
+        public bool IsBookmark { get => _isBookmark; set => Set(ref _isBookmark, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private bool _isActivateProcessingDoc;
-        public bool IsActivateProcessingDoc { get { return _isActivateProcessingDoc; } set { _isActivateProcessingDoc = value; OnPropertyChanged(nameof(IsActivateProcessingDoc)); } }
+        public bool IsActivateProcessingDoc { get => _isActivateProcessingDoc; set => Set(ref _isActivateProcessingDoc, value); }
         private decimal _weightCL;
-        public decimal WeightCL { get { return _weightCL; } set { _weightCL = value; OnPropertyChanged(nameof(WeightCL)); } }
+        public decimal WeightCL { get => _weightCL; set => Set(ref _weightCL, value); }
         private decimal _volumetricCL;
-        public decimal VolumetricCL { get { return _volumetricCL; } set { _volumetricCL = value; OnPropertyChanged(nameof(VolumetricCL)); } }
+        public decimal VolumetricCL { get => _volumetricCL; set => Set(ref _volumetricCL, value); }
         private bool _isDeliveryMethodVisible;
-        public bool IsDeliveryMethodVisible { get { return _isDeliveryMethodVisible; } set { _isDeliveryMethodVisible = value; OnPropertyChanged(nameof(IsDeliveryMethodVisible)); } }
+        public bool IsDeliveryMethodVisible { get => _isDeliveryMethodVisible; set => Set(ref _isDeliveryMethodVisible, value); }
         private string _selectedDeliveryMethod;
-        public string SelectedDeliveryMethod { get { return _selectedDeliveryMethod; } set { _selectedDeliveryMethod = value; OnPropertyChanged(nameof(SelectedDeliveryMethod)); } }
+        public string SelectedDeliveryMethod { get => _selectedDeliveryMethod; set => Set(ref _selectedDeliveryMethod, value); }
         private string _selectedRevisionNumber;
-        public string SelectedRevisionNumber { get { return _selectedRevisionNumber; } set { _selectedRevisionNumber = value; OnPropertyChanged(nameof(SelectedRevisionNumber)); } }
+        public string SelectedRevisionNumber { get => _selectedRevisionNumber; set => Set(ref _selectedRevisionNumber, value); }
         private string _storeNumber;
-        public string StoreNumber { get { return _storeNumber; } set { _storeNumber = value; OnPropertyChanged(nameof(StoreNumber)); } }
+        public string StoreNumber { get => _storeNumber; set => Set(ref _storeNumber, value); }
         private string _eDI;
-        public string EDI { get { return _eDI; } set { _eDI = value; OnPropertyChanged(nameof(EDI)); } }
+        public string EDI { get => _eDI; set => Set(ref _eDI, value); }
         private long _nextDANumber;
-        public long NextDANumber { get { return _nextDANumber; } set { _nextDANumber = value; OnPropertyChanged(nameof(NextDANumber)); } }
+        public long NextDANumber { get => _nextDANumber; set => Set(ref _nextDANumber, value); }
         private string _dANumber;
-        public string DANumber { get { return _dANumber; } set { _dANumber = value; OnPropertyChanged(nameof(DANumber)); } }
+        public string DANumber { get => _dANumber; set => Set(ref _dANumber, value); }
         private bool _taxNotSetup;
-        public bool TaxNotSetup { get { return _taxNotSetup; } set { _taxNotSetup = value; OnPropertyChanged(nameof(TaxNotSetup)); } }
+        public bool TaxNotSetup { get => _taxNotSetup; set => Set(ref _taxNotSetup, value); }
         private List<LineDimensionProfileEntity> _dimensionsList;
-        public List<LineDimensionProfileEntity> DimensionsList { get { return _dimensionsList; } set { _dimensionsList = value; OnPropertyChanged(nameof(DimensionsList)); } }
+        public List<LineDimensionProfileEntity> DimensionsList { get => _dimensionsList; set => Set(ref _dimensionsList, value); }
         private bool _cancellBackOrder;
-        public bool CancellBackOrder { get { return _cancellBackOrder; } set { _cancellBackOrder = value; OnPropertyChanged(nameof(CancellBackOrder)); } }
+        public bool CancellBackOrder { get => _cancellBackOrder; set => Set(ref _cancellBackOrder, value); }
         private int _partialBackorders;
-        public int PartialBackorders { get { return _partialBackorders; } set { _partialBackorders = value; OnPropertyChanged(nameof(PartialBackorders)); } }
+        public int PartialBackorders { get => _partialBackorders; set => Set(ref _partialBackorders, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private decimal _optionalFieldsValue;
-        public decimal OptionalFieldsValue { get { return _optionalFieldsValue; } set { _optionalFieldsValue = value; OnPropertyChanged(nameof(OptionalFieldsValue)); } }
+        public decimal OptionalFieldsValue { get => _optionalFieldsValue; set => Set(ref _optionalFieldsValue, value); }
         private int _listInvBinExtRowId;
-        public int ListInvBinExtRowId { get { return _listInvBinExtRowId; } set { _listInvBinExtRowId = value; OnPropertyChanged(nameof(ListInvBinExtRowId)); } }
+        public int ListInvBinExtRowId { get => _listInvBinExtRowId; set => Set(ref _listInvBinExtRowId, value); }
         private List<AuthorizeTrackingEntity> _authorizeTrackingList;
-        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get { return _authorizeTrackingList; } set { _authorizeTrackingList = value; OnPropertyChanged(nameof(AuthorizeTrackingList)); } }
+        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get => _authorizeTrackingList; set => Set(ref _authorizeTrackingList, value); }
         private int _documentDepartment;
-        public int DocumentDepartment { get { return _documentDepartment; } set { _documentDepartment = value; OnPropertyChanged(nameof(DocumentDepartment)); } }
+        public int DocumentDepartment { get => _documentDepartment; set => Set(ref _documentDepartment, value); }
         private string _gLHelper;
-        public string GLHelper { get { return _gLHelper; } set { _gLHelper = value; OnPropertyChanged(nameof(GLHelper)); } }
+        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
     }
 
     public partial class DBHistEntity : BaseEntity
@@ -194,611 +194,611 @@ namespace Palladium.Entities
     public partial class DashbaordXMLEntity : BaseEntity
     {
         private string _queryName;
-        public string QueryName { get { return _queryName; } set { _queryName = value; OnPropertyChanged(nameof(QueryName)); } }
+        public string QueryName { get => _queryName; set => Set(ref _queryName, value); }
         private string _dataSourceName;
-        public string DataSourceName { get { return _dataSourceName; } set { _dataSourceName = value; OnPropertyChanged(nameof(DataSourceName)); } }
+        public string DataSourceName { get => _dataSourceName; set => Set(ref _dataSourceName, value); }
         private string _displayName;
-        public string DisplayName { get { return _displayName; } set { _displayName = value; OnPropertyChanged(nameof(DisplayName)); } }
+        public string DisplayName { get => _displayName; set => Set(ref _displayName, value); }
         private string _dataSourceType;
-        public string DataSourceType { get { return _dataSourceType; } set { _dataSourceType = value; OnPropertyChanged(nameof(DataSourceType)); } }
+        public string DataSourceType { get => _dataSourceType; set => Set(ref _dataSourceType, value); }
         private string _componentName;
-        public string ComponentName { get { return _componentName; } set { _componentName = value; OnPropertyChanged(nameof(ComponentName)); } }
+        public string ComponentName { get => _componentName; set => Set(ref _componentName, value); }
         private string _queryType;
-        public string QueryType { get { return _queryType; } set { _queryType = value; OnPropertyChanged(nameof(QueryType)); } }
+        public string QueryType { get => _queryType; set => Set(ref _queryType, value); }
     }
 
     public partial class DashboardViewEntity : BaseEntity
     {
         private string _viewName;
-        public string ViewName { get { return _viewName; } set { _viewName = value; OnPropertyChanged(nameof(ViewName)); } }
+        public string ViewName { get => _viewName; set => Set(ref _viewName, value); }
         private string _viewDefinition;
-        public string ViewDefinition { get { return _viewDefinition; } set { _viewDefinition = value; OnPropertyChanged(nameof(ViewDefinition)); } }
+        public string ViewDefinition { get => _viewDefinition; set => Set(ref _viewDefinition, value); }
         private bool _isCustomCube;
-        public bool IsCustomCube { get { return _isCustomCube; } set { _isCustomCube = value; OnPropertyChanged(nameof(IsCustomCube)); } }
+        public bool IsCustomCube { get => _isCustomCube; set => Set(ref _isCustomCube, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 
     public partial class DefaultLocationEntity : BaseEntity
     {
         private int _invLocCount;
-        public int InvLocCount { get { return _invLocCount; } set { _invLocCount = value; OnPropertyChanged(nameof(InvLocCount)); } }
+        public int InvLocCount { get => _invLocCount; set => Set(ref _invLocCount, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
     }
 
     public partial class DefaultNotesOptionsEntity : BaseEntity
     {
         private bool _activateProcessingDoc;
-        public bool ActivateProcessingDoc { get { return _activateProcessingDoc; } set { _activateProcessingDoc = value; OnPropertyChanged(nameof(ActivateProcessingDoc)); } }
+        public bool ActivateProcessingDoc { get => _activateProcessingDoc; set => Set(ref _activateProcessingDoc, value); }
         private bool _sPLineLevel;
-        public bool SPLineLevel { get { return _sPLineLevel; } set { _sPLineLevel = value; OnPropertyChanged(nameof(SPLineLevel)); } }
+        public bool SPLineLevel { get => _sPLineLevel; set => Set(ref _sPLineLevel, value); }
         private string _autoQu;
-        public string AutoQu { get { return _autoQu; } set { _autoQu = value; OnPropertyChanged(nameof(AutoQu)); } }
+        public string AutoQu { get => _autoQu; set => Set(ref _autoQu, value); }
         private int _reqDays;
-        public int ReqDays { get { return _reqDays; } set { _reqDays = value; OnPropertyChanged(nameof(ReqDays)); } }
+        public int ReqDays { get => _reqDays; set => Set(ref _reqDays, value); }
         private bool _useMarkup;
-        public bool UseMarkup { get { return _useMarkup; } set { _useMarkup = value; OnPropertyChanged(nameof(UseMarkup)); } }
+        public bool UseMarkup { get => _useMarkup; set => Set(ref _useMarkup, value); }
         private decimal _markMargPercent;
-        public decimal MarkMargPercent { get { return _markMargPercent; } set { _markMargPercent = value; OnPropertyChanged(nameof(MarkMargPercent)); } }
+        public decimal MarkMargPercent { get => _markMargPercent; set => Set(ref _markMargPercent, value); }
         private int _salesPersonRequired;
-        public int SalesPersonRequired { get { return _salesPersonRequired; } set { _salesPersonRequired = value; OnPropertyChanged(nameof(SalesPersonRequired)); } }
+        public int SalesPersonRequired { get => _salesPersonRequired; set => Set(ref _salesPersonRequired, value); }
         private string _departmentRequired;
-        public string DepartmentRequired { get { return _departmentRequired; } set { _departmentRequired = value; OnPropertyChanged(nameof(DepartmentRequired)); } }
+        public string DepartmentRequired { get => _departmentRequired; set => Set(ref _departmentRequired, value); }
         private bool _aRClearDocs;
-        public bool ARClearDocs { get { return _aRClearDocs; } set { _aRClearDocs = value; OnPropertyChanged(nameof(ARClearDocs)); } }
+        public bool ARClearDocs { get => _aRClearDocs; set => Set(ref _aRClearDocs, value); }
         private bool _autoProjects;
-        public bool AutoProjects { get { return _autoProjects; } set { _autoProjects = value; OnPropertyChanged(nameof(AutoProjects)); } }
+        public bool AutoProjects { get => _autoProjects; set => Set(ref _autoProjects, value); }
         private bool _requireApproval;
-        public bool RequireApproval { get { return _requireApproval; } set { _requireApproval = value; OnPropertyChanged(nameof(RequireApproval)); } }
+        public bool RequireApproval { get => _requireApproval; set => Set(ref _requireApproval, value); }
         private string _defaultPricelist;
-        public string DefaultPricelist { get { return _defaultPricelist; } set { _defaultPricelist = value; OnPropertyChanged(nameof(DefaultPricelist)); } }
+        public string DefaultPricelist { get => _defaultPricelist; set => Set(ref _defaultPricelist, value); }
         private bool _custStockCodes;
-        public bool CustStockCodes { get { return _custStockCodes; } set { _custStockCodes = value; OnPropertyChanged(nameof(CustStockCodes)); } }
+        public bool CustStockCodes { get => _custStockCodes; set => Set(ref _custStockCodes, value); }
         private bool _pOApprovalsEnabled;
-        public bool POApprovalsEnabled { get { return _pOApprovalsEnabled; } set { _pOApprovalsEnabled = value; OnPropertyChanged(nameof(POApprovalsEnabled)); } }
+        public bool POApprovalsEnabled { get => _pOApprovalsEnabled; set => Set(ref _pOApprovalsEnabled, value); }
     }
 
     public partial class DeliveryDriversEntity : BaseEntity
     {
         private string _delDriverCode;
-        public string DelDriverCode { get { return _delDriverCode; } set { _delDriverCode = value; OnPropertyChanged(nameof(DelDriverCode)); } }
+        public string DelDriverCode { get => _delDriverCode; set => Set(ref _delDriverCode, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _delDriverDesc;
-        public string DelDriverDesc { get { return _delDriverDesc; } set { _delDriverDesc = value; OnPropertyChanged(nameof(DelDriverDesc)); } }
+        public string DelDriverDesc { get => _delDriverDesc; set => Set(ref _delDriverDesc, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
     }
 
     public partial class DeliveryDriversFEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _imgFile;
-        public string ImgFile { get { return _imgFile; } set { _imgFile = value; OnPropertyChanged(nameof(ImgFile)); } }
+        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delDriverCode;
-        public string DelDriverCode { get { return _delDriverCode; } set { _delDriverCode = value; OnPropertyChanged(nameof(DelDriverCode)); } }
+        public string DelDriverCode { get => _delDriverCode; set => Set(ref _delDriverCode, value); }
         private DateTime _dateModified;
-        public DateTime DateModified { get { return _dateModified; } set { _dateModified = value; OnPropertyChanged(nameof(DateModified)); } }
+        public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _isEncrypted;
-        public bool IsEncrypted { get { return _isEncrypted; } set { _isEncrypted = value; OnPropertyChanged(nameof(IsEncrypted)); } }
+        public bool IsEncrypted { get => _isEncrypted; set => Set(ref _isEncrypted, value); }
     }
 
     public partial class DeliveryMethodRateBillingEntity : BaseEntity
     {
         private decimal _from;
-        public decimal From { get { return _from; } set { _from = value; OnPropertyChanged(nameof(From)); } }
+        public decimal From { get => _from; set => Set(ref _from, value); }
         private string _to;
-        public string To { get { return _to; } set { _to = value; OnPropertyChanged(nameof(To)); } }
+        public string To { get => _to; set => Set(ref _to, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _delMethodRateService;
-        public string DelMethodRateService { get { return _delMethodRateService; } set { _delMethodRateService = value; OnPropertyChanged(nameof(DelMethodRateService)); } }
+        public string DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
         private string _deliveryMethodRateBilling;
-        public string DeliveryMethodRateBilling { get { return _deliveryMethodRateBilling; } set { _deliveryMethodRateBilling = value; OnPropertyChanged(nameof(DeliveryMethodRateBilling)); } }
+        public string DeliveryMethodRateBilling { get => _deliveryMethodRateBilling; set => Set(ref _deliveryMethodRateBilling, value); }
     }
 
     public partial class DeliveryMethodRatesServicesEntity : BaseEntity
     {
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _minCharge;
-        public decimal MinCharge { get { return _minCharge; } set { _minCharge = value; OnPropertyChanged(nameof(MinCharge)); } }
+        public decimal MinCharge { get => _minCharge; set => Set(ref _minCharge, value); }
         private int _rowID;
-        public int RowID { get { return _rowID; } set { _rowID = value; OnPropertyChanged(nameof(RowID)); } }
+        public int RowID { get => _rowID; set => Set(ref _rowID, value); }
         private int _billingMethods;
-        public int BillingMethods { get { return _billingMethods; } set { _billingMethods = value; OnPropertyChanged(nameof(BillingMethods)); } }
+        public int BillingMethods { get => _billingMethods; set => Set(ref _billingMethods, value); }
         private int _deliveryRateType;
-        public int DeliveryRateType { get { return _deliveryRateType; } set { _deliveryRateType = value; OnPropertyChanged(nameof(DeliveryRateType)); } }
+        public int DeliveryRateType { get => _deliveryRateType; set => Set(ref _deliveryRateType, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _billingMethodsDescription;
-        public string BillingMethodsDescription { get { return _billingMethodsDescription; } set { _billingMethodsDescription = value; OnPropertyChanged(nameof(BillingMethodsDescription)); } }
+        public string BillingMethodsDescription { get => _billingMethodsDescription; set => Set(ref _billingMethodsDescription, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private string _delMethodRateService;
-        public string DelMethodRateService { get { return _delMethodRateService; } set { _delMethodRateService = value; OnPropertyChanged(nameof(DelMethodRateService)); } }
+        public string DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
     }
 
     public partial class DeliveryMethodsEntity : BaseEntity
     {
         private string _courierPrefix;
-        public string CourierPrefix { get { return _courierPrefix; } set { _courierPrefix = value; OnPropertyChanged(nameof(CourierPrefix)); } }
+        public string CourierPrefix { get => _courierPrefix; set => Set(ref _courierPrefix, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private bool _isEnableEnvironment;
-        public bool IsEnableEnvironment { get { return _isEnableEnvironment; } set { _isEnableEnvironment = value; OnPropertyChanged(nameof(IsEnableEnvironment)); } }
+        public bool IsEnableEnvironment { get => _isEnableEnvironment; set => Set(ref _isEnableEnvironment, value); }
         private string _courierServiceType;
-        public string CourierServiceType { get { return _courierServiceType; } set { _courierServiceType = value; OnPropertyChanged(nameof(CourierServiceType)); } }
+        public string CourierServiceType { get => _courierServiceType; set => Set(ref _courierServiceType, value); }
         private bool _isSalesOrder;
-        public bool IsSalesOrder { get { return _isSalesOrder; } set { _isSalesOrder = value; OnPropertyChanged(nameof(IsSalesOrder)); } }
+        public bool IsSalesOrder { get => _isSalesOrder; set => Set(ref _isSalesOrder, value); }
         private bool _isSalesInvoice;
-        public bool IsSalesInvoice { get { return _isSalesInvoice; } set { _isSalesInvoice = value; OnPropertyChanged(nameof(IsSalesInvoice)); } }
+        public bool IsSalesInvoice { get => _isSalesInvoice; set => Set(ref _isSalesInvoice, value); }
         private bool _isMethod;
-        public bool IsMethod { get { return _isMethod; } set { _isMethod = value; OnPropertyChanged(nameof(IsMethod)); } }
+        public bool IsMethod { get => _isMethod; set => Set(ref _isMethod, value); }
         private string _courierSenderAccNo;
-        public string CourierSenderAccNo { get { return _courierSenderAccNo; } set { _courierSenderAccNo = value; OnPropertyChanged(nameof(CourierSenderAccNo)); } }
+        public string CourierSenderAccNo { get => _courierSenderAccNo; set => Set(ref _courierSenderAccNo, value); }
         private string _courierSenderWorkTel;
-        public string CourierSenderWorkTel { get { return _courierSenderWorkTel; } set { _courierSenderWorkTel = value; OnPropertyChanged(nameof(CourierSenderWorkTel)); } }
+        public string CourierSenderWorkTel { get => _courierSenderWorkTel; set => Set(ref _courierSenderWorkTel, value); }
         private string _courierSenderWebsite;
-        public string CourierSenderWebsite { get { return _courierSenderWebsite; } set { _courierSenderWebsite = value; OnPropertyChanged(nameof(CourierSenderWebsite)); } }
+        public string CourierSenderWebsite { get => _courierSenderWebsite; set => Set(ref _courierSenderWebsite, value); }
         private string _courierStoreCode;
-        public string CourierStoreCode { get { return _courierStoreCode; } set { _courierStoreCode = value; OnPropertyChanged(nameof(CourierStoreCode)); } }
+        public string CourierStoreCode { get => _courierStoreCode; set => Set(ref _courierStoreCode, value); }
         private string _courierSenderCompany;
-        public string CourierSenderCompany { get { return _courierSenderCompany; } set { _courierSenderCompany = value; OnPropertyChanged(nameof(CourierSenderCompany)); } }
+        public string CourierSenderCompany { get => _courierSenderCompany; set => Set(ref _courierSenderCompany, value); }
         private string _courierSenderAdd1;
-        public string CourierSenderAdd1 { get { return _courierSenderAdd1; } set { _courierSenderAdd1 = value; OnPropertyChanged(nameof(CourierSenderAdd1)); } }
+        public string CourierSenderAdd1 { get => _courierSenderAdd1; set => Set(ref _courierSenderAdd1, value); }
         private string _courierSenderAdd4;
-        public string CourierSenderAdd4 { get { return _courierSenderAdd4; } set { _courierSenderAdd4 = value; OnPropertyChanged(nameof(CourierSenderAdd4)); } }
+        public string CourierSenderAdd4 { get => _courierSenderAdd4; set => Set(ref _courierSenderAdd4, value); }
         private string _courierSenderAdd5;
-        public string CourierSenderAdd5 { get { return _courierSenderAdd5; } set { _courierSenderAdd5 = value; OnPropertyChanged(nameof(CourierSenderAdd5)); } }
+        public string CourierSenderAdd5 { get => _courierSenderAdd5; set => Set(ref _courierSenderAdd5, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _delMethodDesc;
-        public string DelMethodDesc { get { return _delMethodDesc; } set { _delMethodDesc = value; OnPropertyChanged(nameof(DelMethodDesc)); } }
+        public string DelMethodDesc { get => _delMethodDesc; set => Set(ref _delMethodDesc, value); }
         private string _courierOption;
-        public string CourierOption { get { return _courierOption; } set { _courierOption = value; OnPropertyChanged(nameof(CourierOption)); } }
+        public string CourierOption { get => _courierOption; set => Set(ref _courierOption, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _courierSenderContactPerson;
-        public string CourierSenderContactPerson { get { return _courierSenderContactPerson; } set { _courierSenderContactPerson = value; OnPropertyChanged(nameof(CourierSenderContactPerson)); } }
+        public string CourierSenderContactPerson { get => _courierSenderContactPerson; set => Set(ref _courierSenderContactPerson, value); }
         private bool _isInvoiceAsWaybill;
-        public bool IsInvoiceAsWaybill { get { return _isInvoiceAsWaybill; } set { _isInvoiceAsWaybill = value; OnPropertyChanged(nameof(IsInvoiceAsWaybill)); } }
+        public bool IsInvoiceAsWaybill { get => _isInvoiceAsWaybill; set => Set(ref _isInvoiceAsWaybill, value); }
         private bool _isShipmentFromInvoice;
-        public bool IsShipmentFromInvoice { get { return _isShipmentFromInvoice; } set { _isShipmentFromInvoice = value; OnPropertyChanged(nameof(IsShipmentFromInvoice)); } }
+        public bool IsShipmentFromInvoice { get => _isShipmentFromInvoice; set => Set(ref _isShipmentFromInvoice, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private bool _isDisplay;
-        public bool IsDisplay { get { return _isDisplay; } set { _isDisplay = value; OnPropertyChanged(nameof(IsDisplay)); } }
+        public bool IsDisplay { get => _isDisplay; set => Set(ref _isDisplay, value); }
     }
 
     public partial class DeliveryMethodsFEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _imgFile;
-        public string ImgFile { get { return _imgFile; } set { _imgFile = value; OnPropertyChanged(nameof(ImgFile)); } }
+        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private DateTime _dateModified;
-        public DateTime DateModified { get { return _dateModified; } set { _dateModified = value; OnPropertyChanged(nameof(DateModified)); } }
+        public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _isEncrypted;
-        public bool IsEncrypted { get { return _isEncrypted; } set { _isEncrypted = value; OnPropertyChanged(nameof(IsEncrypted)); } }
+        public bool IsEncrypted { get => _isEncrypted; set => Set(ref _isEncrypted, value); }
     }
 
     public partial class DeliveryPickEntity : BaseEntity
     {
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _deliveryCode;
-        public string DeliveryCode { get { return _deliveryCode; } set { _deliveryCode = value; OnPropertyChanged(nameof(DeliveryCode)); } }
+        public string DeliveryCode { get => _deliveryCode; set => Set(ref _deliveryCode, value); }
         private string _deliveryDesc;
-        public string DeliveryDesc { get { return _deliveryDesc; } set { _deliveryDesc = value; OnPropertyChanged(nameof(DeliveryDesc)); } }
+        public string DeliveryDesc { get => _deliveryDesc; set => Set(ref _deliveryDesc, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
     }
 
     public partial class DeliveryRoutesEntity : BaseEntity
     {
         private string _delRouteCode;
-        public string DelRouteCode { get { return _delRouteCode; } set { _delRouteCode = value; OnPropertyChanged(nameof(DelRouteCode)); } }
+        public string DelRouteCode { get => _delRouteCode; set => Set(ref _delRouteCode, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _delRouteDesc;
-        public string DelRouteDesc { get { return _delRouteDesc; } set { _delRouteDesc = value; OnPropertyChanged(nameof(DelRouteDesc)); } }
+        public string DelRouteDesc { get => _delRouteDesc; set => Set(ref _delRouteDesc, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
     }
 
     public partial class DeliveryRoutesFEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _imgFile;
-        public string ImgFile { get { return _imgFile; } set { _imgFile = value; OnPropertyChanged(nameof(ImgFile)); } }
+        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delRouteCode;
-        public string DelRouteCode { get { return _delRouteCode; } set { _delRouteCode = value; OnPropertyChanged(nameof(DelRouteCode)); } }
+        public string DelRouteCode { get => _delRouteCode; set => Set(ref _delRouteCode, value); }
         private DateTime _dateModified;
-        public DateTime DateModified { get { return _dateModified; } set { _dateModified = value; OnPropertyChanged(nameof(DateModified)); } }
+        public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _isEncrypted;
-        public bool IsEncrypted { get { return _isEncrypted; } set { _isEncrypted = value; OnPropertyChanged(nameof(IsEncrypted)); } }
+        public bool IsEncrypted { get => _isEncrypted; set => Set(ref _isEncrypted, value); }
     }
 
     public partial class DeliveryVehiclesEntity : BaseEntity
     {
         private string _delVehicleCode;
-        public string DelVehicleCode { get { return _delVehicleCode; } set { _delVehicleCode = value; OnPropertyChanged(nameof(DelVehicleCode)); } }
+        public string DelVehicleCode { get => _delVehicleCode; set => Set(ref _delVehicleCode, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _delVehicleDesc;
-        public string DelVehicleDesc { get { return _delVehicleDesc; } set { _delVehicleDesc = value; OnPropertyChanged(nameof(DelVehicleDesc)); } }
+        public string DelVehicleDesc { get => _delVehicleDesc; set => Set(ref _delVehicleDesc, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
     }
 
     public partial class DeliveryVehiclesFEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _imgFile;
-        public string ImgFile { get { return _imgFile; } set { _imgFile = value; OnPropertyChanged(nameof(ImgFile)); } }
+        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delVehicleCode;
-        public string DelVehicleCode { get { return _delVehicleCode; } set { _delVehicleCode = value; OnPropertyChanged(nameof(DelVehicleCode)); } }
+        public string DelVehicleCode { get => _delVehicleCode; set => Set(ref _delVehicleCode, value); }
         private DateTime _dateModified;
-        public DateTime DateModified { get { return _dateModified; } set { _dateModified = value; OnPropertyChanged(nameof(DateModified)); } }
+        public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _isEncrypted;
-        public bool IsEncrypted { get { return _isEncrypted; } set { _isEncrypted = value; OnPropertyChanged(nameof(IsEncrypted)); } }
+        public bool IsEncrypted { get => _isEncrypted; set => Set(ref _isEncrypted, value); }
     }
 
     public partial class DepartmentDisplayEntity : BaseEntity
     {
         private string _department;
-        public string Department { get { return _department; } set { _department = value; OnPropertyChanged(nameof(Department)); } }
+        public string Department { get => _department; set => Set(ref _department, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 
     public partial class DepartmentEntity : BaseEntity
     {
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _displayName;
-        public string DisplayName { get { return _displayName; } set { _displayName = value; OnPropertyChanged(nameof(DisplayName)); } }
+        public string DisplayName { get => _displayName; set => Set(ref _displayName, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
     }
 
     public partial class DepartmentsEntity : BaseEntity
     {
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
     }
 
     public partial class DepositSlipsDEntity : BaseEntity
     {
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private int _count;
-        public int Count { get { return _count; } set { _count = value; OnPropertyChanged(nameof(Count)); } }
+        public int Count { get => _count; set => Set(ref _count, value); }
         private decimal _demon;
-        public decimal Demon { get { return _demon; } set { _demon = value; OnPropertyChanged(nameof(Demon)); } }
+        public decimal Demon { get => _demon; set => Set(ref _demon, value); }
         private string _denomName;
-        public string DenomName { get { return _denomName; } set { _denomName = value; OnPropertyChanged(nameof(DenomName)); } }
+        public string DenomName { get => _denomName; set => Set(ref _denomName, value); }
     }
 
     public partial class DepreciatableAssetEntity : BaseEntity
     {
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private decimal _depreciableValue;
-        public decimal DepreciableValue { get { return _depreciableValue; } set { _depreciableValue = value; OnPropertyChanged(nameof(DepreciableValue)); } }
+        public decimal DepreciableValue { get => _depreciableValue; set => Set(ref _depreciableValue, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private DateTime? _depreciateFrom;
-        public DateTime? DepreciateFrom { get { return _depreciateFrom; } set { _depreciateFrom = value; OnPropertyChanged(nameof(DepreciateFrom)); } }
+        public DateTime? DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
         private bool _updateGLCode1;
-        public bool UpdateGLCode1 { get { return _updateGLCode1; } set { _updateGLCode1 = value; OnPropertyChanged(nameof(UpdateGLCode1)); } }
+        public bool UpdateGLCode1 { get => _updateGLCode1; set => Set(ref _updateGLCode1, value); }
         private bool _updateGLCode2;
-        public bool UpdateGLCode2 { get { return _updateGLCode2; } set { _updateGLCode2 = value; OnPropertyChanged(nameof(UpdateGLCode2)); } }
+        public bool UpdateGLCode2 { get => _updateGLCode2; set => Set(ref _updateGLCode2, value); }
         private bool _updateGLCode3;
-        public bool UpdateGLCode3 { get { return _updateGLCode3; } set { _updateGLCode3 = value; OnPropertyChanged(nameof(UpdateGLCode3)); } }
+        public bool UpdateGLCode3 { get => _updateGLCode3; set => Set(ref _updateGLCode3, value); }
         private bool _updateGLCode4;
-        public bool UpdateGLCode4 { get { return _updateGLCode4; } set { _updateGLCode4 = value; OnPropertyChanged(nameof(UpdateGLCode4)); } }
+        public bool UpdateGLCode4 { get => _updateGLCode4; set => Set(ref _updateGLCode4, value); }
         private bool _updateGLCode5;
-        public bool UpdateGLCode5 { get { return _updateGLCode5; } set { _updateGLCode5 = value; OnPropertyChanged(nameof(UpdateGLCode5)); } }
+        public bool UpdateGLCode5 { get => _updateGLCode5; set => Set(ref _updateGLCode5, value); }
         private string _depAccNo;
-        public string DepAccNo { get { return _depAccNo; } set { _depAccNo = value; OnPropertyChanged(nameof(DepAccNo)); } }
+        public string DepAccNo { get => _depAccNo; set => Set(ref _depAccNo, value); }
         private string _expAccNo;
-        public string ExpAccNo { get { return _expAccNo; } set { _expAccNo = value; OnPropertyChanged(nameof(ExpAccNo)); } }
+        public string ExpAccNo { get => _expAccNo; set => Set(ref _expAccNo, value); }
         private string _accumulatedAccDesc;
-        public string AccumulatedAccDesc { get { return _accumulatedAccDesc; } set { _accumulatedAccDesc = value; OnPropertyChanged(nameof(AccumulatedAccDesc)); } }
+        public string AccumulatedAccDesc { get => _accumulatedAccDesc; set => Set(ref _accumulatedAccDesc, value); }
         private string _depreciationDesc;
-        public string DepreciationDesc { get { return _depreciationDesc; } set { _depreciationDesc = value; OnPropertyChanged(nameof(DepreciationDesc)); } }
+        public string DepreciationDesc { get => _depreciationDesc; set => Set(ref _depreciationDesc, value); }
         private string _depreciationCode1;
-        public string DepreciationCode1 { get { return _depreciationCode1; } set { _depreciationCode1 = value; OnPropertyChanged(nameof(DepreciationCode1)); } }
+        public string DepreciationCode1 { get => _depreciationCode1; set => Set(ref _depreciationCode1, value); }
         private string _depreciationCode2;
-        public string DepreciationCode2 { get { return _depreciationCode2; } set { _depreciationCode2 = value; OnPropertyChanged(nameof(DepreciationCode2)); } }
+        public string DepreciationCode2 { get => _depreciationCode2; set => Set(ref _depreciationCode2, value); }
         private string _depreciationCode3;
-        public string DepreciationCode3 { get { return _depreciationCode3; } set { _depreciationCode3 = value; OnPropertyChanged(nameof(DepreciationCode3)); } }
+        public string DepreciationCode3 { get => _depreciationCode3; set => Set(ref _depreciationCode3, value); }
         private string _depreciationCode4;
-        public string DepreciationCode4 { get { return _depreciationCode4; } set { _depreciationCode4 = value; OnPropertyChanged(nameof(DepreciationCode4)); } }
+        public string DepreciationCode4 { get => _depreciationCode4; set => Set(ref _depreciationCode4, value); }
         private string _depreciationCode5;
-        public string DepreciationCode5 { get { return _depreciationCode5; } set { _depreciationCode5 = value; OnPropertyChanged(nameof(DepreciationCode5)); } }
+        public string DepreciationCode5 { get => _depreciationCode5; set => Set(ref _depreciationCode5, value); }
     }
 
     public partial class DepreciationEntity : BaseEntity
     {
         private decimal _credit;
-        public decimal Credit { get { return _credit; } set { _credit = value; OnPropertyChanged(nameof(Credit)); } }
+        public decimal Credit { get => _credit; set => Set(ref _credit, value); }
         private decimal _debit;
-        public decimal Debit { get { return _debit; } set { _debit = value; OnPropertyChanged(nameof(Debit)); } }
+        public decimal Debit { get => _debit; set => Set(ref _debit, value); }
         private string _assetType;
-        public string AssetType { get { return _assetType; } set { _assetType = value; OnPropertyChanged(nameof(AssetType)); } }
+        public string AssetType { get => _assetType; set => Set(ref _assetType, value); }
         private string _accountNumber;
-        public string AccountNumber { get { return _accountNumber; } set { _accountNumber = value; OnPropertyChanged(nameof(AccountNumber)); } }
+        public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private DateTime _transactionDate;
-        public DateTime TransactionDate { get { return _transactionDate; } set { _transactionDate = value; OnPropertyChanged(nameof(TransactionDate)); } }
+        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private string _accountDescription;
-        public string AccountDescription { get { return _accountDescription; } set { _accountDescription = value; OnPropertyChanged(nameof(AccountDescription)); } }
+        public string AccountDescription { get => _accountDescription; set => Set(ref _accountDescription, value); }
         private bool _isCredit;
-        public bool IsCredit { get { return _isCredit; } set { _isCredit = value; OnPropertyChanged(nameof(IsCredit)); } }
+        public bool IsCredit { get => _isCredit; set => Set(ref _isCredit, value); }
         private decimal _asset;
-        public decimal Asset { get { return _asset; } set { _asset = value; OnPropertyChanged(nameof(Asset)); } }
+        public decimal Asset { get => _asset; set => Set(ref _asset, value); }
         private List<DepreciationEntity> _depreciationList;
-        public List<DepreciationEntity> DepreciationList { get { return _depreciationList; } set { _depreciationList = value; OnPropertyChanged(nameof(DepreciationList)); } }
+        public List<DepreciationEntity> DepreciationList { get => _depreciationList; set => Set(ref _depreciationList, value); }
         private string _assetDescription;
-        public string AssetDescription { get { return _assetDescription; } set { _assetDescription = value; OnPropertyChanged(nameof(AssetDescription)); } }
+        public string AssetDescription { get => _assetDescription; set => Set(ref _assetDescription, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
     }
 
     public partial class DepreciationHistoryEntity : BaseEntity
     {
         private string _strAssetCode;
-        public string strAssetCode { get { return _strAssetCode; } set { _strAssetCode = value; OnPropertyChanged(nameof(strAssetCode)); } }
+        public string strAssetCode { get => _strAssetCode; set => Set(ref _strAssetCode, value); }
         private decimal _decOtherValue1;
-        public decimal decOtherValue1 { get { return _decOtherValue1; } set { _decOtherValue1 = value; OnPropertyChanged(nameof(decOtherValue1)); } }
+        public decimal decOtherValue1 { get => _decOtherValue1; set => Set(ref _decOtherValue1, value); }
         private decimal _decOtherValue2;
-        public decimal decOtherValue2 { get { return _decOtherValue2; } set { _decOtherValue2 = value; OnPropertyChanged(nameof(decOtherValue2)); } }
+        public decimal decOtherValue2 { get => _decOtherValue2; set => Set(ref _decOtherValue2, value); }
         private decimal _decOtherValue3;
-        public decimal decOtherValue3 { get { return _decOtherValue3; } set { _decOtherValue3 = value; OnPropertyChanged(nameof(decOtherValue3)); } }
+        public decimal decOtherValue3 { get => _decOtherValue3; set => Set(ref _decOtherValue3, value); }
         private decimal _decOtherValue4;
-        public decimal decOtherValue4 { get { return _decOtherValue4; } set { _decOtherValue4 = value; OnPropertyChanged(nameof(decOtherValue4)); } }
+        public decimal decOtherValue4 { get => _decOtherValue4; set => Set(ref _decOtherValue4, value); }
         private decimal _decOtherValue5;
-        public decimal decOtherValue5 { get { return _decOtherValue5; } set { _decOtherValue5 = value; OnPropertyChanged(nameof(decOtherValue5)); } }
+        public decimal decOtherValue5 { get => _decOtherValue5; set => Set(ref _decOtherValue5, value); }
         private DateTime? _dteDepreciationDate;
-        public DateTime? dteDepreciationDate { get { return _dteDepreciationDate; } set { _dteDepreciationDate = value; OnPropertyChanged(nameof(dteDepreciationDate)); } }
+        public DateTime? dteDepreciationDate { get => _dteDepreciationDate; set => Set(ref _dteDepreciationDate, value); }
         private long _lngID;
-        public long lngID { get { return _lngID; } set { _lngID = value; OnPropertyChanged(nameof(lngID)); } }
+        public long lngID { get => _lngID; set => Set(ref _lngID, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private DateTime _maxDate;
-        public DateTime MaxDate { get { return _maxDate; } set { _maxDate = value; OnPropertyChanged(nameof(MaxDate)); } }
+        public DateTime MaxDate { get => _maxDate; set => Set(ref _maxDate, value); }
     }
 
     public partial class DepreciationHistoryTrackingEntity : BaseEntity
     {
         private DateTime _editedDateTime;
-        public DateTime EditedDateTime { get { return _editedDateTime; } set { _editedDateTime = value; OnPropertyChanged(nameof(EditedDateTime)); } }
+        public DateTime EditedDateTime { get => _editedDateTime; set => Set(ref _editedDateTime, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
         private DateTime? _depreciationDate;
-        public DateTime? DepreciationDate { get { return _depreciationDate; } set { _depreciationDate = value; OnPropertyChanged(nameof(DepreciationDate)); } }
+        public DateTime? DepreciationDate { get => _depreciationDate; set => Set(ref _depreciationDate, value); }
         private decimal _otherValue1_OldValue;
-        public decimal OtherValue1_OldValue { get { return _otherValue1_OldValue; } set { _otherValue1_OldValue = value; OnPropertyChanged(nameof(OtherValue1_OldValue)); } }
+        public decimal OtherValue1_OldValue { get => _otherValue1_OldValue; set => Set(ref _otherValue1_OldValue, value); }
         private decimal _otherValue1_NewValue;
-        public decimal OtherValue1_NewValue { get { return _otherValue1_NewValue; } set { _otherValue1_NewValue = value; OnPropertyChanged(nameof(OtherValue1_NewValue)); } }
+        public decimal OtherValue1_NewValue { get => _otherValue1_NewValue; set => Set(ref _otherValue1_NewValue, value); }
         private decimal _otherValue2_OldValue;
-        public decimal OtherValue2_OldValue { get { return _otherValue2_OldValue; } set { _otherValue2_OldValue = value; OnPropertyChanged(nameof(OtherValue2_OldValue)); } }
+        public decimal OtherValue2_OldValue { get => _otherValue2_OldValue; set => Set(ref _otherValue2_OldValue, value); }
         private decimal _otherValue2_NewValue;
-        public decimal OtherValue2_NewValue { get { return _otherValue2_NewValue; } set { _otherValue2_NewValue = value; OnPropertyChanged(nameof(OtherValue2_NewValue)); } }
+        public decimal OtherValue2_NewValue { get => _otherValue2_NewValue; set => Set(ref _otherValue2_NewValue, value); }
         private decimal _otherValue3_OldValue;
-        public decimal OtherValue3_OldValue { get { return _otherValue3_OldValue; } set { _otherValue3_OldValue = value; OnPropertyChanged(nameof(OtherValue3_OldValue)); } }
+        public decimal OtherValue3_OldValue { get => _otherValue3_OldValue; set => Set(ref _otherValue3_OldValue, value); }
         private decimal _otherValue3_NewValue;
-        public decimal OtherValue3_NewValue { get { return _otherValue3_NewValue; } set { _otherValue3_NewValue = value; OnPropertyChanged(nameof(OtherValue3_NewValue)); } }
+        public decimal OtherValue3_NewValue { get => _otherValue3_NewValue; set => Set(ref _otherValue3_NewValue, value); }
         private decimal _otherValue4_OldValue;
-        public decimal OtherValue4_OldValue { get { return _otherValue4_OldValue; } set { _otherValue4_OldValue = value; OnPropertyChanged(nameof(OtherValue4_OldValue)); } }
+        public decimal OtherValue4_OldValue { get => _otherValue4_OldValue; set => Set(ref _otherValue4_OldValue, value); }
         private decimal _otherValue4_NewValue;
-        public decimal OtherValue4_NewValue { get { return _otherValue4_NewValue; } set { _otherValue4_NewValue = value; OnPropertyChanged(nameof(OtherValue4_NewValue)); } }
+        public decimal OtherValue4_NewValue { get => _otherValue4_NewValue; set => Set(ref _otherValue4_NewValue, value); }
         private decimal _otherValue5_OldValue;
-        public decimal OtherValue5_OldValue { get { return _otherValue5_OldValue; } set { _otherValue5_OldValue = value; OnPropertyChanged(nameof(OtherValue5_OldValue)); } }
+        public decimal OtherValue5_OldValue { get => _otherValue5_OldValue; set => Set(ref _otherValue5_OldValue, value); }
         private decimal _otherValue5_NewValue;
-        public decimal OtherValue5_NewValue { get { return _otherValue5_NewValue; } set { _otherValue5_NewValue = value; OnPropertyChanged(nameof(OtherValue5_NewValue)); } }
+        public decimal OtherValue5_NewValue { get => _otherValue5_NewValue; set => Set(ref _otherValue5_NewValue, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
     }
 
     public partial class DepreciationMethodEntity : BaseEntity
     {
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private decimal _percentage;
-        public decimal Percentage { get { return _percentage; } set { _percentage = value; OnPropertyChanged(nameof(Percentage)); } }
+        public decimal Percentage { get => _percentage; set => Set(ref _percentage, value); }
         private int _calculationMethod;
-        public int CalculationMethod { get { return _calculationMethod; } set { _calculationMethod = value; OnPropertyChanged(nameof(CalculationMethod)); } }
+        public int CalculationMethod { get => _calculationMethod; set => Set(ref _calculationMethod, value); }
         private decimal _initialPercentage;
-        public decimal InitialPercentage { get { return _initialPercentage; } set { _initialPercentage = value; OnPropertyChanged(nameof(InitialPercentage)); } }
+        public decimal InitialPercentage { get => _initialPercentage; set => Set(ref _initialPercentage, value); }
         private bool _isactive;
-        public bool Isactive { get { return _isactive; } set { _isactive = value; OnPropertyChanged(nameof(Isactive)); } }
+        public bool Isactive { get => _isactive; set => Set(ref _isactive, value); }
         private decimal _years;
-        public decimal Years { get { return _years; } set { _years = value; OnPropertyChanged(nameof(Years)); } }
+        public decimal Years { get => _years; set => Set(ref _years, value); }
         private string _calcMethod;
-        public string CalcMethod { get { return _calcMethod; } set { _calcMethod = value; OnPropertyChanged(nameof(CalcMethod)); } }
+        public string CalcMethod { get => _calcMethod; set => Set(ref _calcMethod, value); }
         private string _calculationMethodDescription;
-        public string CalculationMethodDescription { get { return _calculationMethodDescription; } set { _calculationMethodDescription = value; OnPropertyChanged(nameof(CalculationMethodDescription)); } }
+        public string CalculationMethodDescription { get => _calculationMethodDescription; set => Set(ref _calculationMethodDescription, value); }
     }
 
     public partial class DimProLinesEntity : BaseEntity
     {
         private string _lineDesc;
-        public string LineDesc { get { return _lineDesc; } set { _lineDesc = value; OnPropertyChanged(nameof(LineDesc)); } }
+        public string LineDesc { get => _lineDesc; set => Set(ref _lineDesc, value); }
         private int _defaultValue;
-        public int DefaultValue { get { return _defaultValue; } set { _defaultValue = value; OnPropertyChanged(nameof(DefaultValue)); } }
+        public int DefaultValue { get => _defaultValue; set => Set(ref _defaultValue, value); }
         private bool _isReadOnly;
-        public bool IsReadOnly { get { return _isReadOnly; } set { _isReadOnly = value; OnPropertyChanged(nameof(IsReadOnly)); } }
+        public bool IsReadOnly { get => _isReadOnly; set => Set(ref _isReadOnly, value); }
         private bool _isVisible;
-        public bool IsVisible { get { return _isVisible; } set { _isVisible = value; OnPropertyChanged(nameof(IsVisible)); } }
+        public bool IsVisible { get => _isVisible; set => Set(ref _isVisible, value); }
     }
 
     public partial class DimensionProfilesEntity : BaseEntity
     {
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _roundingDecimals;
-        public int RoundingDecimals { get { return _roundingDecimals; } set { _roundingDecimals = value; OnPropertyChanged(nameof(RoundingDecimals)); } }
+        public int RoundingDecimals { get => _roundingDecimals; set => Set(ref _roundingDecimals, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
     }
 
     public partial class DimensionsEntity : BaseEntity
     {
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private int _colNo;
-        public int ColNo { get { return _colNo; } set { _colNo = value; OnPropertyChanged(nameof(ColNo)); } }
+        public int ColNo { get => _colNo; set => Set(ref _colNo, value); }
         private string _value;
-        public string Value { get { return _value; } set { _value = value; OnPropertyChanged(nameof(Value)); } }
+        public string Value { get => _value; set => Set(ref _value, value); }
         private string _colHeading;
-        public string ColHeading { get { return _colHeading; } set { _colHeading = value; OnPropertyChanged(nameof(ColHeading)); } }
+        public string ColHeading { get => _colHeading; set => Set(ref _colHeading, value); }
         private bool _visible;
-        public bool Visible { get { return _visible; } set { _visible = value; OnPropertyChanged(nameof(Visible)); } }
+        public bool Visible { get => _visible; set => Set(ref _visible, value); }
         private bool _allowEditing;
-        public bool AllowEditing { get { return _allowEditing; } set { _allowEditing = value; OnPropertyChanged(nameof(AllowEditing)); } }
+        public bool AllowEditing { get => _allowEditing; set => Set(ref _allowEditing, value); }
         private string _documentID;
-        public string DocumentID { get { return _documentID; } set { _documentID = value; OnPropertyChanged(nameof(DocumentID)); } }
+        public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
     }
 
     public partial class DirectoryItemEntity : BaseEntity
     {
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _absolutePath;
-        public string AbsolutePath { get { return _absolutePath; } set { _absolutePath = value; OnPropertyChanged(nameof(AbsolutePath)); } }
+        public string AbsolutePath { get => _absolutePath; set => Set(ref _absolutePath, value); }
         private bool _isDirectory;
-        public bool IsDirectory { get { return _isDirectory; } set { _isDirectory = value; OnPropertyChanged(nameof(IsDirectory)); } }
+        public bool IsDirectory { get => _isDirectory; set => Set(ref _isDirectory, value); }
         private string _baseUri;
-        public string BaseUri { get { return _baseUri; } set { _baseUri = value; OnPropertyChanged(nameof(BaseUri)); } }
+        public string BaseUri { get => _baseUri; set => Set(ref _baseUri, value); }
         private DateTime _dateCreated;
-        public DateTime DateCreated { get { return _dateCreated; } set { _dateCreated = value; OnPropertyChanged(nameof(DateCreated)); } }
+        public DateTime DateCreated { get => _dateCreated; set => Set(ref _dateCreated, value); }
         private string _items;
-        public string Items { get { return _items; } set { _items = value; OnPropertyChanged(nameof(Items)); } }
+        public string Items { get => _items; set => Set(ref _items, value); }
     }
 
     public partial class DisplayClientInfoBrowserAREntity : BaseEntity
     {
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
         private string _information;
-        public string Information { get { return _information; } set { _information = value; OnPropertyChanged(nameof(Information)); } }
+        public string Information { get => _information; set => Set(ref _information, value); }
     }
 
     public partial class DisplayClientNotesBrowserAREntity : BaseEntity
     {
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
     }
 
     public partial class DisplayCollectionLettersEntity : BaseEntity
     {
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _totalDue;
-        public decimal TotalDue { get { return _totalDue; } set { _totalDue = value; OnPropertyChanged(nameof(TotalDue)); } }
+        public decimal TotalDue { get => _totalDue; set => Set(ref _totalDue, value); }
         private int _current;
-        public int Current { get { return _current; } set { _current = value; OnPropertyChanged(nameof(Current)); } }
+        public int Current { get => _current; set => Set(ref _current, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
     }
 
     public partial class DisplayCustomerEnquiryEntity : BaseEntity
@@ -812,477 +812,477 @@ namespace Palladium.Entities
     public partial class DisplayCustomerTargetEntity : BaseEntity
     {
         private string _targets;
-        public string Targets { get { return _targets; } set { _targets = value; OnPropertyChanged(nameof(Targets)); } }
+        public string Targets { get => _targets; set => Set(ref _targets, value); }
     }
 
     public partial class DisplayDeliveryMethodRateServicesAndBillingEntity : BaseEntity
     {
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private int _deliveryRateType;
-        public int DeliveryRateType { get { return _deliveryRateType; } set { _deliveryRateType = value; OnPropertyChanged(nameof(DeliveryRateType)); } }
+        public int DeliveryRateType { get => _deliveryRateType; set => Set(ref _deliveryRateType, value); }
         private decimal _from;
-        public decimal From { get { return _from; } set { _from = value; OnPropertyChanged(nameof(From)); } }
+        public decimal From { get => _from; set => Set(ref _from, value); }
         private string _to;
-        public string To { get { return _to; } set { _to = value; OnPropertyChanged(nameof(To)); } }
+        public string To { get => _to; set => Set(ref _to, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private int _billingMethods;
-        public int BillingMethods { get { return _billingMethods; } set { _billingMethods = value; OnPropertyChanged(nameof(BillingMethods)); } }
+        public int BillingMethods { get => _billingMethods; set => Set(ref _billingMethods, value); }
         private decimal _minCharge;
-        public decimal MinCharge { get { return _minCharge; } set { _minCharge = value; OnPropertyChanged(nameof(MinCharge)); } }
+        public decimal MinCharge { get => _minCharge; set => Set(ref _minCharge, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _delMethodRateService;
-        public string DelMethodRateService { get { return _delMethodRateService; } set { _delMethodRateService = value; OnPropertyChanged(nameof(DelMethodRateService)); } }
+        public string DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
         private string _deliveryMethodRateBilling;
-        public string DeliveryMethodRateBilling { get { return _deliveryMethodRateBilling; } set { _deliveryMethodRateBilling = value; OnPropertyChanged(nameof(DeliveryMethodRateBilling)); } }
+        public string DeliveryMethodRateBilling { get => _deliveryMethodRateBilling; set => Set(ref _deliveryMethodRateBilling, value); }
     }
 
     public partial class DisplayDocsTransEntity : BaseEntity
     {
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _formattedAmount;
-        public decimal FormattedAmount { get { return _formattedAmount; } set { _formattedAmount = value; OnPropertyChanged(nameof(FormattedAmount)); } }
+        public decimal FormattedAmount { get => _formattedAmount; set => Set(ref _formattedAmount, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private decimal _totalF;
-        public decimal TotalF { get { return _totalF; } set { _totalF = value; OnPropertyChanged(nameof(TotalF)); } }
+        public decimal TotalF { get => _totalF; set => Set(ref _totalF, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private int _vendCustPayID;
-        public int VendCustPayID { get { return _vendCustPayID; } set { _vendCustPayID = value; OnPropertyChanged(nameof(VendCustPayID)); } }
+        public int VendCustPayID { get => _vendCustPayID; set => Set(ref _vendCustPayID, value); }
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
     }
 
     public partial class DisplayItemSalesEntity : BaseEntity
     {
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
     }
 
     public partial class DisplayLostSalesDataEntity : BaseEntity
     {
         private int _salesDocCount;
-        public int SalesDocCount { get { return _salesDocCount; } set { _salesDocCount = value; OnPropertyChanged(nameof(SalesDocCount)); } }
+        public int SalesDocCount { get => _salesDocCount; set => Set(ref _salesDocCount, value); }
         private string _salesDoc;
-        public string SalesDoc { get { return _salesDoc; } set { _salesDoc = value; OnPropertyChanged(nameof(SalesDoc)); } }
+        public string SalesDoc { get => _salesDoc; set => Set(ref _salesDoc, value); }
     }
 
     public partial class DisplayOpenOrdersEntity : BaseEntity
     {
         private string _ordDocID;
-        public string OrdDocID { get { return _ordDocID; } set { _ordDocID = value; OnPropertyChanged(nameof(OrdDocID)); } }
+        public string OrdDocID { get => _ordDocID; set => Set(ref _ordDocID, value); }
     }
 
     public partial class DisplaySalesPurchaseDocCount : BaseEntity
     {
         private decimal _salesInvoiceAmount;
-        public decimal SalesInvoiceAmount { get { return _salesInvoiceAmount; } set { _salesInvoiceAmount = value; OnPropertyChanged(nameof(SalesInvoiceAmount)); } }
+        public decimal SalesInvoiceAmount { get => _salesInvoiceAmount; set => Set(ref _salesInvoiceAmount, value); }
         private decimal _salesInvoiceTotalAmount;
-        public decimal SalesInvoiceTotalAmount { get { return _salesInvoiceTotalAmount; } set { _salesInvoiceTotalAmount = value; OnPropertyChanged(nameof(SalesInvoiceTotalAmount)); } }
+        public decimal SalesInvoiceTotalAmount { get => _salesInvoiceTotalAmount; set => Set(ref _salesInvoiceTotalAmount, value); }
         private decimal _salesOrderAmount;
-        public decimal SalesOrderAmount { get { return _salesOrderAmount; } set { _salesOrderAmount = value; OnPropertyChanged(nameof(SalesOrderAmount)); } }
+        public decimal SalesOrderAmount { get => _salesOrderAmount; set => Set(ref _salesOrderAmount, value); }
         private decimal _salesOrderTotalAmount;
-        public decimal SalesOrderTotalAmount { get { return _salesOrderTotalAmount; } set { _salesOrderTotalAmount = value; OnPropertyChanged(nameof(SalesOrderTotalAmount)); } }
+        public decimal SalesOrderTotalAmount { get => _salesOrderTotalAmount; set => Set(ref _salesOrderTotalAmount, value); }
         private decimal _salesQuoteAmount;
-        public decimal SalesQuoteAmount { get { return _salesQuoteAmount; } set { _salesQuoteAmount = value; OnPropertyChanged(nameof(SalesQuoteAmount)); } }
+        public decimal SalesQuoteAmount { get => _salesQuoteAmount; set => Set(ref _salesQuoteAmount, value); }
         private decimal _salesQuoteTotalAmount;
-        public decimal SalesQuoteTotalAmount { get { return _salesQuoteTotalAmount; } set { _salesQuoteTotalAmount = value; OnPropertyChanged(nameof(SalesQuoteTotalAmount)); } }
+        public decimal SalesQuoteTotalAmount { get => _salesQuoteTotalAmount; set => Set(ref _salesQuoteTotalAmount, value); }
         private decimal _purchaseInvoiceAmount;
-        public decimal PurchaseInvoiceAmount { get { return _purchaseInvoiceAmount; } set { _purchaseInvoiceAmount = value; OnPropertyChanged(nameof(PurchaseInvoiceAmount)); } }
+        public decimal PurchaseInvoiceAmount { get => _purchaseInvoiceAmount; set => Set(ref _purchaseInvoiceAmount, value); }
         private decimal _purchaseInvoiceTotalAmount;
-        public decimal PurchaseInvoiceTotalAmount { get { return _purchaseInvoiceTotalAmount; } set { _purchaseInvoiceTotalAmount = value; OnPropertyChanged(nameof(PurchaseInvoiceTotalAmount)); } }
+        public decimal PurchaseInvoiceTotalAmount { get => _purchaseInvoiceTotalAmount; set => Set(ref _purchaseInvoiceTotalAmount, value); }
         private decimal _purchaseOrderAmount;
-        public decimal PurchaseOrderAmount { get { return _purchaseOrderAmount; } set { _purchaseOrderAmount = value; OnPropertyChanged(nameof(PurchaseOrderAmount)); } }
+        public decimal PurchaseOrderAmount { get => _purchaseOrderAmount; set => Set(ref _purchaseOrderAmount, value); }
         private decimal _purchaseOrderTotalAmount;
-        public decimal PurchaseOrderTotalAmount { get { return _purchaseOrderTotalAmount; } set { _purchaseOrderTotalAmount = value; OnPropertyChanged(nameof(PurchaseOrderTotalAmount)); } }
+        public decimal PurchaseOrderTotalAmount { get => _purchaseOrderTotalAmount; set => Set(ref _purchaseOrderTotalAmount, value); }
         private decimal _purchaseQuoteAmount;
-        public decimal PurchaseQuoteAmount { get { return _purchaseQuoteAmount; } set { _purchaseQuoteAmount = value; OnPropertyChanged(nameof(PurchaseQuoteAmount)); } }
+        public decimal PurchaseQuoteAmount { get => _purchaseQuoteAmount; set => Set(ref _purchaseQuoteAmount, value); }
         private decimal _purchaseQuoteTotalAmount;
-        public decimal PurchaseQuoteTotalAmount { get { return _purchaseQuoteTotalAmount; } set { _purchaseQuoteTotalAmount = value; OnPropertyChanged(nameof(PurchaseQuoteTotalAmount)); } }
+        public decimal PurchaseQuoteTotalAmount { get => _purchaseQuoteTotalAmount; set => Set(ref _purchaseQuoteTotalAmount, value); }
         private string _salesInvoiceCount;
-        public string SalesInvoiceCount { get { return _salesInvoiceCount; } set { _salesInvoiceCount = value; OnPropertyChanged(nameof(SalesInvoiceCount)); } }
+        public string SalesInvoiceCount { get => _salesInvoiceCount; set => Set(ref _salesInvoiceCount, value); }
         private string _salesInvoiceTotalCount;
-        public string SalesInvoiceTotalCount { get { return _salesInvoiceTotalCount; } set { _salesInvoiceTotalCount = value; OnPropertyChanged(nameof(SalesInvoiceTotalCount)); } }
+        public string SalesInvoiceTotalCount { get => _salesInvoiceTotalCount; set => Set(ref _salesInvoiceTotalCount, value); }
         private string _salesOrderCount;
-        public string SalesOrderCount { get { return _salesOrderCount; } set { _salesOrderCount = value; OnPropertyChanged(nameof(SalesOrderCount)); } }
+        public string SalesOrderCount { get => _salesOrderCount; set => Set(ref _salesOrderCount, value); }
         private string _salesOrderTotalCount;
-        public string SalesOrderTotalCount { get { return _salesOrderTotalCount; } set { _salesOrderTotalCount = value; OnPropertyChanged(nameof(SalesOrderTotalCount)); } }
+        public string SalesOrderTotalCount { get => _salesOrderTotalCount; set => Set(ref _salesOrderTotalCount, value); }
         private string _salesQuoteCount;
-        public string SalesQuoteCount { get { return _salesQuoteCount; } set { _salesQuoteCount = value; OnPropertyChanged(nameof(SalesQuoteCount)); } }
+        public string SalesQuoteCount { get => _salesQuoteCount; set => Set(ref _salesQuoteCount, value); }
         private string _salesQuoteTotalCount;
-        public string SalesQuoteTotalCount { get { return _salesQuoteTotalCount; } set { _salesQuoteTotalCount = value; OnPropertyChanged(nameof(SalesQuoteTotalCount)); } }
+        public string SalesQuoteTotalCount { get => _salesQuoteTotalCount; set => Set(ref _salesQuoteTotalCount, value); }
         private string _purchaseInvoiceCount;
-        public string PurchaseInvoiceCount { get { return _purchaseInvoiceCount; } set { _purchaseInvoiceCount = value; OnPropertyChanged(nameof(PurchaseInvoiceCount)); } }
+        public string PurchaseInvoiceCount { get => _purchaseInvoiceCount; set => Set(ref _purchaseInvoiceCount, value); }
         private string _purchaseInvoiceTotalCount;
-        public string PurchaseInvoiceTotalCount { get { return _purchaseInvoiceTotalCount; } set { _purchaseInvoiceTotalCount = value; OnPropertyChanged(nameof(PurchaseInvoiceTotalCount)); } }
+        public string PurchaseInvoiceTotalCount { get => _purchaseInvoiceTotalCount; set => Set(ref _purchaseInvoiceTotalCount, value); }
         private string _purchaseOrderCount;
-        public string PurchaseOrderCount { get { return _purchaseOrderCount; } set { _purchaseOrderCount = value; OnPropertyChanged(nameof(PurchaseOrderCount)); } }
+        public string PurchaseOrderCount { get => _purchaseOrderCount; set => Set(ref _purchaseOrderCount, value); }
         private string _purchaseOrderTotalCount;
-        public string PurchaseOrderTotalCount { get { return _purchaseOrderTotalCount; } set { _purchaseOrderTotalCount = value; OnPropertyChanged(nameof(PurchaseOrderTotalCount)); } }
+        public string PurchaseOrderTotalCount { get => _purchaseOrderTotalCount; set => Set(ref _purchaseOrderTotalCount, value); }
         private string _purchaseQuoteCount;
-        public string PurchaseQuoteCount { get { return _purchaseQuoteCount; } set { _purchaseQuoteCount = value; OnPropertyChanged(nameof(PurchaseQuoteCount)); } }
+        public string PurchaseQuoteCount { get => _purchaseQuoteCount; set => Set(ref _purchaseQuoteCount, value); }
         private string _purchaseQuoteTotalCount;
-        public string PurchaseQuoteTotalCount { get { return _purchaseQuoteTotalCount; } set { _purchaseQuoteTotalCount = value; OnPropertyChanged(nameof(PurchaseQuoteTotalCount)); } }
+        public string PurchaseQuoteTotalCount { get => _purchaseQuoteTotalCount; set => Set(ref _purchaseQuoteTotalCount, value); }
         private int _openTask;
-        public int OpenTask { get { return _openTask; } set { _openTask = value; OnPropertyChanged(nameof(OpenTask)); } }
+        public int OpenTask { get => _openTask; set => Set(ref _openTask, value); }
         private int _overdueToday;
-        public int OverdueToday { get { return _overdueToday; } set { _overdueToday = value; OnPropertyChanged(nameof(OverdueToday)); } }
+        public int OverdueToday { get => _overdueToday; set => Set(ref _overdueToday, value); }
         private int _inProgressTask;
-        public int InProgressTask { get { return _inProgressTask; } set { _inProgressTask = value; OnPropertyChanged(nameof(InProgressTask)); } }
+        public int InProgressTask { get => _inProgressTask; set => Set(ref _inProgressTask, value); }
         private int _overdueTask;
-        public int OverdueTask { get { return _overdueTask; } set { _overdueTask = value; OnPropertyChanged(nameof(OverdueTask)); } }
+        public int OverdueTask { get => _overdueTask; set => Set(ref _overdueTask, value); }
         private int _outstandingPOApproveCount;
-        public int OutstandingPOApproveCount { get { return _outstandingPOApproveCount; } set { _outstandingPOApproveCount = value; OnPropertyChanged(nameof(OutstandingPOApproveCount)); } }
+        public int OutstandingPOApproveCount { get => _outstandingPOApproveCount; set => Set(ref _outstandingPOApproveCount, value); }
         private int _requisitionApproveCount;
-        public int RequisitionApproveCount { get { return _requisitionApproveCount; } set { _requisitionApproveCount = value; OnPropertyChanged(nameof(RequisitionApproveCount)); } }
+        public int RequisitionApproveCount { get => _requisitionApproveCount; set => Set(ref _requisitionApproveCount, value); }
         private int _creditNoteCount;
-        public int CreditNoteCount { get { return _creditNoteCount; } set { _creditNoteCount = value; OnPropertyChanged(nameof(CreditNoteCount)); } }
+        public int CreditNoteCount { get => _creditNoteCount; set => Set(ref _creditNoteCount, value); }
         private int _creditRequestApproveCount;
-        public int CreditRequestApproveCount { get { return _creditRequestApproveCount; } set { _creditRequestApproveCount = value; OnPropertyChanged(nameof(CreditRequestApproveCount)); } }
+        public int CreditRequestApproveCount { get => _creditRequestApproveCount; set => Set(ref _creditRequestApproveCount, value); }
         private int _journalEntryApproveCount;
-        public int JournalEntryApproveCount { get { return _journalEntryApproveCount; } set { _journalEntryApproveCount = value; OnPropertyChanged(nameof(JournalEntryApproveCount)); } }
+        public int JournalEntryApproveCount { get => _journalEntryApproveCount; set => Set(ref _journalEntryApproveCount, value); }
     }
 
     public partial class DisplayTradingTimesEntity : BaseEntity
     {
         private string _day;
-        public string Day { get { return _day; } set { _day = value; OnPropertyChanged(nameof(Day)); } }
+        public string Day { get => _day; set => Set(ref _day, value); }
         private string _trading;
-        public string Trading { get { return _trading; } set { _trading = value; OnPropertyChanged(nameof(Trading)); } }
+        public string Trading { get => _trading; set => Set(ref _trading, value); }
         private string _tradingFrom;
-        public string TradingFrom { get { return _tradingFrom; } set { _tradingFrom = value; OnPropertyChanged(nameof(TradingFrom)); } }
+        public string TradingFrom { get => _tradingFrom; set => Set(ref _tradingFrom, value); }
         private string _tradingTo;
-        public string TradingTo { get { return _tradingTo; } set { _tradingTo = value; OnPropertyChanged(nameof(TradingTo)); } }
+        public string TradingTo { get => _tradingTo; set => Set(ref _tradingTo, value); }
         private string _delivery;
-        public string Delivery { get { return _delivery; } set { _delivery = value; OnPropertyChanged(nameof(Delivery)); } }
+        public string Delivery { get => _delivery; set => Set(ref _delivery, value); }
         private string _deliveryFrom;
-        public string DeliveryFrom { get { return _deliveryFrom; } set { _deliveryFrom = value; OnPropertyChanged(nameof(DeliveryFrom)); } }
+        public string DeliveryFrom { get => _deliveryFrom; set => Set(ref _deliveryFrom, value); }
         private string _deliveryTo;
-        public string DeliveryTo { get { return _deliveryTo; } set { _deliveryTo = value; OnPropertyChanged(nameof(DeliveryTo)); } }
+        public string DeliveryTo { get => _deliveryTo; set => Set(ref _deliveryTo, value); }
     }
 
     public partial class DisplayTransactionEntity : BaseEntity
     {
         private string _transaction;
-        public string Transaction { get { return _transaction; } set { _transaction = value; OnPropertyChanged(nameof(Transaction)); } }
+        public string Transaction { get => _transaction; set => Set(ref _transaction, value); }
         private DateTime _date;
-        public DateTime Date { get { return _date; } set { _date = value; OnPropertyChanged(nameof(Date)); } }
+        public DateTime Date { get => _date; set => Set(ref _date, value); }
         private decimal _balance;
-        public decimal Balance { get { return _balance; } set { _balance = value; OnPropertyChanged(nameof(Balance)); } }
+        public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private decimal _credit;
-        public decimal Credit { get { return _credit; } set { _credit = value; OnPropertyChanged(nameof(Credit)); } }
+        public decimal Credit { get => _credit; set => Set(ref _credit, value); }
         private decimal _debit;
-        public decimal Debit { get { return _debit; } set { _debit = value; OnPropertyChanged(nameof(Debit)); } }
+        public decimal Debit { get => _debit; set => Set(ref _debit, value); }
         private string _document;
-        public string Document { get { return _document; } set { _document = value; OnPropertyChanged(nameof(Document)); } }
+        public string Document { get => _document; set => Set(ref _document, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private long _custPayID;
-        public long CustPayID { get { return _custPayID; } set { _custPayID = value; OnPropertyChanged(nameof(CustPayID)); } }
+        public long CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
     }
 
     public partial class DisplayTrendsEntity : BaseEntity
     {
         private int _year;
-        public int Year { get { return _year; } set { _year = value; OnPropertyChanged(nameof(Year)); } }
+        public int Year { get => _year; set => Set(ref _year, value); }
         private int _month;
-        public int Month { get { return _month; } set { _month = value; OnPropertyChanged(nameof(Month)); } }
+        public int Month { get => _month; set => Set(ref _month, value); }
         private string _totalSales;
-        public string TotalSales { get { return _totalSales; } set { _totalSales = value; OnPropertyChanged(nameof(TotalSales)); } }
+        public string TotalSales { get => _totalSales; set => Set(ref _totalSales, value); }
     }
 
     public partial class DisposalReasonsEntity : BaseEntity
     {
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class DocumentEntity : BaseEntity
     {
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private string _deliveryAdvice;
-        public string DeliveryAdvice { get { return _deliveryAdvice; } set { _deliveryAdvice = value; OnPropertyChanged(nameof(DeliveryAdvice)); } }
+        public string DeliveryAdvice { get => _deliveryAdvice; set => Set(ref _deliveryAdvice, value); }
         private List<DocumentEntity> _listDocument;
-        public List<DocumentEntity> listDocument { get { return _listDocument; } set { _listDocument = value; OnPropertyChanged(nameof(listDocument)); } }
+        public List<DocumentEntity> listDocument { get => _listDocument; set => Set(ref _listDocument, value); }
         private byte[] _file;
-        public byte[] File { get { return _file; } set { _file = value; OnPropertyChanged(nameof(File)); } }
+        public byte[] File { get => _file; set => Set(ref _file, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _documentID;
-        public string DocumentID { get { return _documentID; } set { _documentID = value; OnPropertyChanged(nameof(DocumentID)); } }
+        public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
         private DateTime? _modified;
-        public DateTime? Modified { get { return _modified; } set { _modified = value; OnPropertyChanged(nameof(Modified)); } }
+        public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
         private string _extension;
-        public string Extension { get { return _extension; } set { _extension = value; OnPropertyChanged(nameof(Extension)); } }
+        public string Extension { get => _extension; set => Set(ref _extension, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private bool _isEnc;
-        public bool IsEnc { get { return _isEnc; } set { _isEnc = value; OnPropertyChanged(nameof(IsEnc)); } }
+        public bool IsEnc { get => _isEnc; set => Set(ref _isEnc, value); }
         private int _documentCount;
-        public int documentCount { get { return _documentCount; } set { _documentCount = value; OnPropertyChanged(nameof(documentCount)); } }
+        public int documentCount { get => _documentCount; set => Set(ref _documentCount, value); }
         private int _attachOn;
-        public int AttachOn { get { return _attachOn; } set { _attachOn = value; OnPropertyChanged(nameof(AttachOn)); } }
+        public int AttachOn { get => _attachOn; set => Set(ref _attachOn, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _isEnable;
-        public bool IsEnable { get { return _isEnable; } set { _isEnable = value; OnPropertyChanged(nameof(IsEnable)); } }
+        public bool IsEnable { get => _isEnable; set => Set(ref _isEnable, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
     }
 
     public partial class DocumentsEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private byte[] _file;
-        public byte[] File { get { return _file; } set { _file = value; OnPropertyChanged(nameof(File)); } }
+        public byte[] File { get => _file; set => Set(ref _file, value); }
     }
 
     public partial class EFDRegisterConfigKenyaEntity : BaseEntity
     {
         private string _password;
-        public string Password { get { return _password; } set { _password = value; OnPropertyChanged(nameof(Password)); } }
+        public string Password { get => _password; set => Set(ref _password, value); }
         private int _kenyaConfigurationType;
-        public int KenyaConfigurationType { get { return _kenyaConfigurationType; } set { _kenyaConfigurationType = value; OnPropertyChanged(nameof(KenyaConfigurationType)); } }
+        public int KenyaConfigurationType { get => _kenyaConfigurationType; set => Set(ref _kenyaConfigurationType, value); }
         private string _iPAddress;
-        public string IPAddress { get { return _iPAddress; } set { _iPAddress = value; OnPropertyChanged(nameof(IPAddress)); } }
+        public string IPAddress { get => _iPAddress; set => Set(ref _iPAddress, value); }
         private int _port;
-        public int Port { get { return _port; } set { _port = value; OnPropertyChanged(nameof(Port)); } }
+        public int Port { get => _port; set => Set(ref _port, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _kenyaBranchId;
-        public string KenyaBranchId { get { return _kenyaBranchId; } set { _kenyaBranchId = value; OnPropertyChanged(nameof(KenyaBranchId)); } }
+        public string KenyaBranchId { get => _kenyaBranchId; set => Set(ref _kenyaBranchId, value); }
         private string _cUPin;
-        public string CUPin { get { return _cUPin; } set { _cUPin = value; OnPropertyChanged(nameof(CUPin)); } }
+        public string CUPin { get => _cUPin; set => Set(ref _cUPin, value); }
         private string _kenyaBasicAuthKey;
-        public string KenyaBasicAuthKey { get { return _kenyaBasicAuthKey; } set { _kenyaBasicAuthKey = value; OnPropertyChanged(nameof(KenyaBasicAuthKey)); } }
+        public string KenyaBasicAuthKey { get => _kenyaBasicAuthKey; set => Set(ref _kenyaBasicAuthKey, value); }
         private string _kenyaInvoicePIN;
-        public string KenyaInvoicePIN { get { return _kenyaInvoicePIN; } set { _kenyaInvoicePIN = value; OnPropertyChanged(nameof(KenyaInvoicePIN)); } }
+        public string KenyaInvoicePIN { get => _kenyaInvoicePIN; set => Set(ref _kenyaInvoicePIN, value); }
         private string _kenyaConnectionURL;
-        public string KenyaConnectionURL { get { return _kenyaConnectionURL; } set { _kenyaConnectionURL = value; OnPropertyChanged(nameof(KenyaConnectionURL)); } }
+        public string KenyaConnectionURL { get => _kenyaConnectionURL; set => Set(ref _kenyaConnectionURL, value); }
     }
 
     public partial class Enums : BaseEntity
     {
         private string _aRSalesType;
-        public string ARSalesType { get { return _aRSalesType; } set { _aRSalesType = value; OnPropertyChanged(nameof(ARSalesType)); } }
+        public string ARSalesType { get => _aRSalesType; set => Set(ref _aRSalesType, value); }
         private string _wSTransactionType;
-        public string WSTransactionType { get { return _wSTransactionType; } set { _wSTransactionType = value; OnPropertyChanged(nameof(WSTransactionType)); } }
+        public string WSTransactionType { get => _wSTransactionType; set => Set(ref _wSTransactionType, value); }
         private string _enumHelper;
-        public string EnumHelper { get { return _enumHelper; } set { _enumHelper = value; OnPropertyChanged(nameof(EnumHelper)); } }
+        public string EnumHelper { get => _enumHelper; set => Set(ref _enumHelper, value); }
         private string _controlType;
-        public string ControlType { get { return _controlType; } set { _controlType = value; OnPropertyChanged(nameof(ControlType)); } }
+        public string ControlType { get => _controlType; set => Set(ref _controlType, value); }
         private string _acctToFind;
-        public string AcctToFind { get { return _acctToFind; } set { _acctToFind = value; OnPropertyChanged(nameof(AcctToFind)); } }
+        public string AcctToFind { get => _acctToFind; set => Set(ref _acctToFind, value); }
         private string _inventoryTypeFind;
-        public string InventoryTypeFind { get { return _inventoryTypeFind; } set { _inventoryTypeFind = value; OnPropertyChanged(nameof(InventoryTypeFind)); } }
+        public string InventoryTypeFind { get => _inventoryTypeFind; set => Set(ref _inventoryTypeFind, value); }
         private string _customerFilter;
-        public string CustomerFilter { get { return _customerFilter; } set { _customerFilter = value; OnPropertyChanged(nameof(CustomerFilter)); } }
+        public string CustomerFilter { get => _customerFilter; set => Set(ref _customerFilter, value); }
         private string _documentTypeEnum;
-        public string DocumentTypeEnum { get { return _documentTypeEnum; } set { _documentTypeEnum = value; OnPropertyChanged(nameof(DocumentTypeEnum)); } }
+        public string DocumentTypeEnum { get => _documentTypeEnum; set => Set(ref _documentTypeEnum, value); }
         private string _clTemplate;
-        public string clTemplate { get { return _clTemplate; } set { _clTemplate = value; OnPropertyChanged(nameof(clTemplate)); } }
+        public string clTemplate { get => _clTemplate; set => Set(ref _clTemplate, value); }
         private string _countryTeleCodesEnum;
-        public string CountryTeleCodesEnum { get { return _countryTeleCodesEnum; } set { _countryTeleCodesEnum = value; OnPropertyChanged(nameof(CountryTeleCodesEnum)); } }
+        public string CountryTeleCodesEnum { get => _countryTeleCodesEnum; set => Set(ref _countryTeleCodesEnum, value); }
         private int _itemType;
-        public int ItemType { get { return _itemType; } set { _itemType = value; OnPropertyChanged(nameof(ItemType)); } }
+        public int ItemType { get => _itemType; set => Set(ref _itemType, value); }
         private string _assetEnums;
-        public string AssetEnums { get { return _assetEnums; } set { _assetEnums = value; OnPropertyChanged(nameof(AssetEnums)); } }
+        public string AssetEnums { get => _assetEnums; set => Set(ref _assetEnums, value); }
         private string _authorizationType;
-        public string AuthorizationType { get { return _authorizationType; } set { _authorizationType = value; OnPropertyChanged(nameof(AuthorizationType)); } }
+        public string AuthorizationType { get => _authorizationType; set => Set(ref _authorizationType, value); }
         private string _projectAllocationType;
-        public string ProjectAllocationType { get { return _projectAllocationType; } set { _projectAllocationType = value; OnPropertyChanged(nameof(ProjectAllocationType)); } }
+        public string ProjectAllocationType { get => _projectAllocationType; set => Set(ref _projectAllocationType, value); }
         private string _gPCalculatorSettings;
-        public string GPCalculatorSettings { get { return _gPCalculatorSettings; } set { _gPCalculatorSettings = value; OnPropertyChanged(nameof(GPCalculatorSettings)); } }
+        public string GPCalculatorSettings { get => _gPCalculatorSettings; set => Set(ref _gPCalculatorSettings, value); }
         private string _warning;
-        public string Warning { get { return _warning; } set { _warning = value; OnPropertyChanged(nameof(Warning)); } }
+        public string Warning { get => _warning; set => Set(ref _warning, value); }
         private string _tranType;
-        public string TranType { get { return _tranType; } set { _tranType = value; OnPropertyChanged(nameof(TranType)); } }
+        public string TranType { get => _tranType; set => Set(ref _tranType, value); }
         private string _sOUnavailableEnum;
-        public string SOUnavailableEnum { get { return _sOUnavailableEnum; } set { _sOUnavailableEnum = value; OnPropertyChanged(nameof(SOUnavailableEnum)); } }
+        public string SOUnavailableEnum { get => _sOUnavailableEnum; set => Set(ref _sOUnavailableEnum, value); }
         private string _actionUpdateMode;
-        public string ActionUpdateMode { get { return _actionUpdateMode; } set { _actionUpdateMode = value; OnPropertyChanged(nameof(ActionUpdateMode)); } }
+        public string ActionUpdateMode { get => _actionUpdateMode; set => Set(ref _actionUpdateMode, value); }
         private string _pL_DeliveryType;
-        public string PL_DeliveryType { get { return _pL_DeliveryType; } set { _pL_DeliveryType = value; OnPropertyChanged(nameof(PL_DeliveryType)); } }
+        public string PL_DeliveryType { get => _pL_DeliveryType; set => Set(ref _pL_DeliveryType, value); }
         private string _processingEnum;
-        public string ProcessingEnum { get { return _processingEnum; } set { _processingEnum = value; OnPropertyChanged(nameof(ProcessingEnum)); } }
+        public string ProcessingEnum { get => _processingEnum; set => Set(ref _processingEnum, value); }
         private string _workshop;
-        public string Workshop { get { return _workshop; } set { _workshop = value; OnPropertyChanged(nameof(Workshop)); } }
+        public string Workshop { get => _workshop; set => Set(ref _workshop, value); }
         private string _itemTypeEnum;
-        public string ItemTypeEnum { get { return _itemTypeEnum; } set { _itemTypeEnum = value; OnPropertyChanged(nameof(ItemTypeEnum)); } }
+        public string ItemTypeEnum { get => _itemTypeEnum; set => Set(ref _itemTypeEnum, value); }
         private string _enquiryType;
-        public string EnquiryType { get { return _enquiryType; } set { _enquiryType = value; OnPropertyChanged(nameof(EnquiryType)); } }
+        public string EnquiryType { get => _enquiryType; set => Set(ref _enquiryType, value); }
         private string _invLocationBinPickerModuleType;
-        public string InvLocationBinPickerModuleType { get { return _invLocationBinPickerModuleType; } set { _invLocationBinPickerModuleType = value; OnPropertyChanged(nameof(InvLocationBinPickerModuleType)); } }
+        public string InvLocationBinPickerModuleType { get => _invLocationBinPickerModuleType; set => Set(ref _invLocationBinPickerModuleType, value); }
         private string _docTypeToFind;
-        public string DocTypeToFind { get { return _docTypeToFind; } set { _docTypeToFind = value; OnPropertyChanged(nameof(DocTypeToFind)); } }
+        public string DocTypeToFind { get => _docTypeToFind; set => Set(ref _docTypeToFind, value); }
         private string _tranTypeSerialNumbers;
-        public string TranTypeSerialNumbers { get { return _tranTypeSerialNumbers; } set { _tranTypeSerialNumbers = value; OnPropertyChanged(nameof(TranTypeSerialNumbers)); } }
+        public string TranTypeSerialNumbers { get => _tranTypeSerialNumbers; set => Set(ref _tranTypeSerialNumbers, value); }
         private string _reversalType;
-        public string ReversalType { get { return _reversalType; } set { _reversalType = value; OnPropertyChanged(nameof(ReversalType)); } }
+        public string ReversalType { get => _reversalType; set => Set(ref _reversalType, value); }
         private string _messageType;
-        public string MessageType { get { return _messageType; } set { _messageType = value; OnPropertyChanged(nameof(MessageType)); } }
+        public string MessageType { get => _messageType; set => Set(ref _messageType, value); }
         private string _filterItemsEnum;
-        public string FilterItemsEnum { get { return _filterItemsEnum; } set { _filterItemsEnum = value; OnPropertyChanged(nameof(FilterItemsEnum)); } }
+        public string FilterItemsEnum { get => _filterItemsEnum; set => Set(ref _filterItemsEnum, value); }
         private string _jobStatusEnum;
-        public string JobStatusEnum { get { return _jobStatusEnum; } set { _jobStatusEnum = value; OnPropertyChanged(nameof(JobStatusEnum)); } }
+        public string JobStatusEnum { get => _jobStatusEnum; set => Set(ref _jobStatusEnum, value); }
         private int _pOSDrawerStatus;
-        public int POSDrawerStatus { get { return _pOSDrawerStatus; } set { _pOSDrawerStatus = value; OnPropertyChanged(nameof(POSDrawerStatus)); } }
+        public int POSDrawerStatus { get => _pOSDrawerStatus; set => Set(ref _pOSDrawerStatus, value); }
         private string _posDrawerTransactionType;
-        public string PosDrawerTransactionType { get { return _posDrawerTransactionType; } set { _posDrawerTransactionType = value; OnPropertyChanged(nameof(PosDrawerTransactionType)); } }
+        public string PosDrawerTransactionType { get => _posDrawerTransactionType; set => Set(ref _posDrawerTransactionType, value); }
         private string _invoiceLineType;
-        public string InvoiceLineType { get { return _invoiceLineType; } set { _invoiceLineType = value; OnPropertyChanged(nameof(InvoiceLineType)); } }
+        public string InvoiceLineType { get => _invoiceLineType; set => Set(ref _invoiceLineType, value); }
     }
 
     public partial class ExpenseTypeEntity : BaseEntity
     {
         private bool _isactive;
-        public bool Isactive { get { return _isactive; } set { _isactive = value; OnPropertyChanged(nameof(Isactive)); } }
+        public bool Isactive { get => _isactive; set => Set(ref _isactive, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _unitOfMeasure;
-        public string UnitOfMeasure { get { return _unitOfMeasure; } set { _unitOfMeasure = value; OnPropertyChanged(nameof(UnitOfMeasure)); } }
+        public string UnitOfMeasure { get => _unitOfMeasure; set => Set(ref _unitOfMeasure, value); }
     }
 
     public partial class FEFTPaymentEntity : BaseEntity
     {
         private string _tillno;
-        public string Tillno { get { return _tillno; } set { _tillno = value; OnPropertyChanged(nameof(Tillno)); } }
+        public string Tillno { get => _tillno; set => Set(ref _tillno, value); }
         private string _cashierId;
-        public string CashierId { get { return _cashierId; } set { _cashierId = value; OnPropertyChanged(nameof(CashierId)); } }
+        public string CashierId { get => _cashierId; set => Set(ref _cashierId, value); }
         private string _documentNumber;
-        public string documentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(documentNumber)); } }
+        public string documentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _tenderName;
-        public string TenderName { get { return _tenderName; } set { _tenderName = value; OnPropertyChanged(nameof(TenderName)); } }
+        public string TenderName { get => _tenderName; set => Set(ref _tenderName, value); }
         private bool _isCreditNote;
-        public bool IsCreditNote { get { return _isCreditNote; } set { _isCreditNote = value; OnPropertyChanged(nameof(IsCreditNote)); } }
+        public bool IsCreditNote { get => _isCreditNote; set => Set(ref _isCreditNote, value); }
     }
 
     public partial class FieldTypeMasterEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private int _fieldType;
-        public int FieldType { get { return _fieldType; } set { _fieldType = value; OnPropertyChanged(nameof(FieldType)); } }
+        public int FieldType { get => _fieldType; set => Set(ref _fieldType, value); }
     }
 
     public partial class FileEntity : BaseEntity
     {
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private byte[] _file;
-        public byte[] File { get { return _file; } set { _file = value; OnPropertyChanged(nameof(File)); } }
+        public byte[] File { get => _file; set => Set(ref _file, value); }
         private int _fileSize;
-        public int FileSize { get { return _fileSize; } set { _fileSize = value; OnPropertyChanged(nameof(FileSize)); } }
+        public int FileSize { get => _fileSize; set => Set(ref _fileSize, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _enc;
-        public bool Enc { get { return _enc; } set { _enc = value; OnPropertyChanged(nameof(Enc)); } }
+        public bool Enc { get => _enc; set => Set(ref _enc, value); }
         private DateTime? _modified;
-        public DateTime? Modified { get { return _modified; } set { _modified = value; OnPropertyChanged(nameof(Modified)); } }
+        public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
         private string _stringFileSize;
-        public string StringFileSize { get { return _stringFileSize; } set { _stringFileSize = value; OnPropertyChanged(nameof(StringFileSize)); } }
+        public string StringFileSize { get => _stringFileSize; set => Set(ref _stringFileSize, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private string _vendName;
-        public string VendName { get { return _vendName; } set { _vendName = value; OnPropertyChanged(nameof(VendName)); } }
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private long _size;
-        public long Size { get { return _size; } set { _size = value; OnPropertyChanged(nameof(Size)); } }
+        public long Size { get => _size; set => Set(ref _size, value); }
         private int _fileType;
-        public int FileType { get { return _fileType; } set { _fileType = value; OnPropertyChanged(nameof(FileType)); } }
+        public int FileType { get => _fileType; set => Set(ref _fileType, value); }
     }
 
     public partial class FinishHistoryDisplayEntity : BaseEntity
     {
         private string _totalCredits;
-        public string TotalCredits { get { return _totalCredits; } set { _totalCredits = value; OnPropertyChanged(nameof(TotalCredits)); } }
+        public string TotalCredits { get => _totalCredits; set => Set(ref _totalCredits, value); }
         private string _totalDebits;
-        public string TotalDebits { get { return _totalDebits; } set { _totalDebits = value; OnPropertyChanged(nameof(TotalDebits)); } }
+        public string TotalDebits { get => _totalDebits; set => Set(ref _totalDebits, value); }
         private string _aRBal;
-        public string ARBal { get { return _aRBal; } set { _aRBal = value; OnPropertyChanged(nameof(ARBal)); } }
+        public string ARBal { get => _aRBal; set => Set(ref _aRBal, value); }
         private string _openRecInv;
-        public string OpenRecInv { get { return _openRecInv; } set { _openRecInv = value; OnPropertyChanged(nameof(OpenRecInv)); } }
+        public string OpenRecInv { get => _openRecInv; set => Set(ref _openRecInv, value); }
         private string _aPBal;
-        public string APBal { get { return _aPBal; } set { _aPBal = value; OnPropertyChanged(nameof(APBal)); } }
+        public string APBal { get => _aPBal; set => Set(ref _aPBal, value); }
         private string _openPayInv;
-        public string OpenPayInv { get { return _openPayInv; } set { _openPayInv = value; OnPropertyChanged(nameof(OpenPayInv)); } }
+        public string OpenPayInv { get => _openPayInv; set => Set(ref _openPayInv, value); }
         private long? _invBal;
-        public long? InvBal { get { return _invBal; } set { _invBal = value; OnPropertyChanged(nameof(InvBal)); } }
+        public long? InvBal { get => _invBal; set => Set(ref _invBal, value); }
         private string _actInventoryBal;
-        public string ActInventoryBal { get { return _actInventoryBal; } set { _actInventoryBal = value; OnPropertyChanged(nameof(ActInventoryBal)); } }
+        public string ActInventoryBal { get => _actInventoryBal; set => Set(ref _actInventoryBal, value); }
         private string _separateDepositAccount;
-        public string SeparateDepositAccount { get { return _separateDepositAccount; } set { _separateDepositAccount = value; OnPropertyChanged(nameof(SeparateDepositAccount)); } }
+        public string SeparateDepositAccount { get => _separateDepositAccount; set => Set(ref _separateDepositAccount, value); }
         private decimal _depositBalance;
-        public decimal DepositBalance { get { return _depositBalance; } set { _depositBalance = value; OnPropertyChanged(nameof(DepositBalance)); } }
+        public decimal DepositBalance { get => _depositBalance; set => Set(ref _depositBalance, value); }
         private string _salesDeposits;
-        public string SalesDeposits { get { return _salesDeposits; } set { _salesDeposits = value; OnPropertyChanged(nameof(SalesDeposits)); } }
+        public string SalesDeposits { get => _salesDeposits; set => Set(ref _salesDeposits, value); }
         private string _separatePrePayAccount;
-        public string SeparatePrePayAccount { get { return _separatePrePayAccount; } set { _separatePrePayAccount = value; OnPropertyChanged(nameof(SeparatePrePayAccount)); } }
+        public string SeparatePrePayAccount { get => _separatePrePayAccount; set => Set(ref _separatePrePayAccount, value); }
         private decimal _prePayBalance;
-        public decimal PrePayBalance { get { return _prePayBalance; } set { _prePayBalance = value; OnPropertyChanged(nameof(PrePayBalance)); } }
+        public decimal PrePayBalance { get => _prePayBalance; set => Set(ref _prePayBalance, value); }
         private string _purchasePrepayments;
-        public string PurchasePrepayments { get { return _purchasePrepayments; } set { _purchasePrepayments = value; OnPropertyChanged(nameof(PurchasePrepayments)); } }
+        public string PurchasePrepayments { get => _purchasePrepayments; set => Set(ref _purchasePrepayments, value); }
     }
 
     public partial class FormDocsEntity : BaseEntity
     {
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private bool _docDefault;
-        public bool DocDefault { get { return _docDefault; } set { _docDefault = value; OnPropertyChanged(nameof(DocDefault)); } }
+        public bool DocDefault { get => _docDefault; set => Set(ref _docDefault, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _printer;
-        public string Printer { get { return _printer; } set { _printer = value; OnPropertyChanged(nameof(Printer)); } }
+        public string Printer { get => _printer; set => Set(ref _printer, value); }
         private string _form;
-        public string Form { get { return _form; } set { _form = value; OnPropertyChanged(nameof(Form)); } }
+        public string Form { get => _form; set => Set(ref _form, value); }
         private string _typeDescription;
-        public string TypeDescription { get { return _typeDescription; } set { _typeDescription = value; OnPropertyChanged(nameof(TypeDescription)); } }
+        public string TypeDescription { get => _typeDescription; set => Set(ref _typeDescription, value); }
         private bool _globalDoc;
-        public bool GlobalDoc { get { return _globalDoc; } set { _globalDoc = value; OnPropertyChanged(nameof(GlobalDoc)); } }
+        public bool GlobalDoc { get => _globalDoc; set => Set(ref _globalDoc, value); }
     }
 
     public partial class FormLabelDocsEntity : BaseEntity
     {
         private string _printer;
-        public string Printer { get { return _printer; } set { _printer = value; OnPropertyChanged(nameof(Printer)); } }
+        public string Printer { get => _printer; set => Set(ref _printer, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private bool _docDefault;
-        public bool DocDefault { get { return _docDefault; } set { _docDefault = value; OnPropertyChanged(nameof(DocDefault)); } }
+        public bool DocDefault { get => _docDefault; set => Set(ref _docDefault, value); }
         private string _form;
-        public string Form { get { return _form; } set { _form = value; OnPropertyChanged(nameof(Form)); } }
+        public string Form { get => _form; set => Set(ref _form, value); }
         private bool _globalDoc;
-        public bool GlobalDoc { get { return _globalDoc; } set { _globalDoc = value; OnPropertyChanged(nameof(GlobalDoc)); } }
+        public bool GlobalDoc { get => _globalDoc; set => Set(ref _globalDoc, value); }
     }
 
     public partial class FormSetsSaveRequestEntity : BaseEntity
@@ -1300,165 +1300,165 @@ namespace Palladium.Entities
     public partial class FormsPTBLEntity : BaseEntity
     {
         private string _printerName;
-        public string PrinterName { get { return _printerName; } set { _printerName = value; OnPropertyChanged(nameof(PrinterName)); } }
+        public string PrinterName { get => _printerName; set => Set(ref _printerName, value); }
         private bool _useDefault;
-        public bool UseDefault { get { return _useDefault; } set { _useDefault = value; OnPropertyChanged(nameof(UseDefault)); } }
+        public bool UseDefault { get => _useDefault; set => Set(ref _useDefault, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
     }
 
     public partial class FreehandQuotesEntity : BaseEntity
     {
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private decimal _price;
-        public decimal Price { get { return _price; } set { _price = value; OnPropertyChanged(nameof(Price)); } }
+        public decimal Price { get => _price; set => Set(ref _price, value); }
         private decimal _cost;
-        public decimal Cost { get { return _cost; } set { _cost = value; OnPropertyChanged(nameof(Cost)); } }
+        public decimal Cost { get => _cost; set => Set(ref _cost, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private decimal _discountPercentage;
-        public decimal DiscountPercentage { get { return _discountPercentage; } set { _discountPercentage = value; OnPropertyChanged(nameof(DiscountPercentage)); } }
+        public decimal DiscountPercentage { get => _discountPercentage; set => Set(ref _discountPercentage, value); }
         private decimal _markUp;
-        public decimal MarkUp { get { return _markUp; } set { _markUp = value; OnPropertyChanged(nameof(MarkUp)); } }
+        public decimal MarkUp { get => _markUp; set => Set(ref _markUp, value); }
         private string _vendName;
-        public string VendName { get { return _vendName; } set { _vendName = value; OnPropertyChanged(nameof(VendName)); } }
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private int _containerItemID;
-        public int ContainerItemID { get { return _containerItemID; } set { _containerItemID = value; OnPropertyChanged(nameof(ContainerItemID)); } }
+        public int ContainerItemID { get => _containerItemID; set => Set(ref _containerItemID, value); }
         private string _taxObj;
-        public string TaxObj { get { return _taxObj; } set { _taxObj = value; OnPropertyChanged(nameof(TaxObj)); } }
+        public string TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
         private bool _isCurrencyDifferes;
-        public bool IsCurrencyDifferes { get { return _isCurrencyDifferes; } set { _isCurrencyDifferes = value; OnPropertyChanged(nameof(IsCurrencyDifferes)); } }
+        public bool IsCurrencyDifferes { get => _isCurrencyDifferes; set => Set(ref _isCurrencyDifferes, value); }
         private bool _isDiscountTax;
-        public bool IsDiscountTax { get { return _isDiscountTax; } set { _isDiscountTax = value; OnPropertyChanged(nameof(IsDiscountTax)); } }
+        public bool IsDiscountTax { get => _isDiscountTax; set => Set(ref _isDiscountTax, value); }
         private decimal _tax;
-        public decimal Tax { get { return _tax; } set { _tax = value; OnPropertyChanged(nameof(Tax)); } }
+        public decimal Tax { get => _tax; set => Set(ref _tax, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private string _lineField1;
-        public string LineField1 { get { return _lineField1; } set { _lineField1 = value; OnPropertyChanged(nameof(LineField1)); } }
+        public string LineField1 { get => _lineField1; set => Set(ref _lineField1, value); }
         private string _lineField2;
-        public string LineField2 { get { return _lineField2; } set { _lineField2 = value; OnPropertyChanged(nameof(LineField2)); } }
+        public string LineField2 { get => _lineField2; set => Set(ref _lineField2, value); }
         private string _lineField3;
-        public string LineField3 { get { return _lineField3; } set { _lineField3 = value; OnPropertyChanged(nameof(LineField3)); } }
+        public string LineField3 { get => _lineField3; set => Set(ref _lineField3, value); }
         private string _lineField4;
-        public string LineField4 { get { return _lineField4; } set { _lineField4 = value; OnPropertyChanged(nameof(LineField4)); } }
+        public string LineField4 { get => _lineField4; set => Set(ref _lineField4, value); }
         private string _lineField5;
-        public string LineField5 { get { return _lineField5; } set { _lineField5 = value; OnPropertyChanged(nameof(LineField5)); } }
+        public string LineField5 { get => _lineField5; set => Set(ref _lineField5, value); }
         private string _lineField6;
-        public string LineField6 { get { return _lineField6; } set { _lineField6 = value; OnPropertyChanged(nameof(LineField6)); } }
+        public string LineField6 { get => _lineField6; set => Set(ref _lineField6, value); }
         private string _lineField7;
-        public string LineField7 { get { return _lineField7; } set { _lineField7 = value; OnPropertyChanged(nameof(LineField7)); } }
+        public string LineField7 { get => _lineField7; set => Set(ref _lineField7, value); }
         private string _lineField8;
-        public string LineField8 { get { return _lineField8; } set { _lineField8 = value; OnPropertyChanged(nameof(LineField8)); } }
+        public string LineField8 { get => _lineField8; set => Set(ref _lineField8, value); }
         private string _lineField9;
-        public string LineField9 { get { return _lineField9; } set { _lineField9 = value; OnPropertyChanged(nameof(LineField9)); } }
+        public string LineField9 { get => _lineField9; set => Set(ref _lineField9, value); }
         private string _lineField10;
-        public string LineField10 { get { return _lineField10; } set { _lineField10 = value; OnPropertyChanged(nameof(LineField10)); } }
+        public string LineField10 { get => _lineField10; set => Set(ref _lineField10, value); }
         private string _lineField11;
-        public string LineField11 { get { return _lineField11; } set { _lineField11 = value; OnPropertyChanged(nameof(LineField11)); } }
+        public string LineField11 { get => _lineField11; set => Set(ref _lineField11, value); }
         private string _lineField12;
-        public string LineField12 { get { return _lineField12; } set { _lineField12 = value; OnPropertyChanged(nameof(LineField12)); } }
+        public string LineField12 { get => _lineField12; set => Set(ref _lineField12, value); }
         private bool _isUpsellItem;
-        public bool IsUpsellItem { get { return _isUpsellItem; } set { _isUpsellItem = value; OnPropertyChanged(nameof(IsUpsellItem)); } }
+        public bool IsUpsellItem { get => _isUpsellItem; set => Set(ref _isUpsellItem, value); }
         private bool _isUpsellItemLaunched;
-        public bool IsUpsellItemLaunched { get { return _isUpsellItemLaunched; } set { _isUpsellItemLaunched = value; OnPropertyChanged(nameof(IsUpsellItemLaunched)); } }
+        public bool IsUpsellItemLaunched { get => _isUpsellItemLaunched; set => Set(ref _isUpsellItemLaunched, value); }
         private bool _isVisible;
-        public bool IsVisible { get { return _isVisible; } set { _isVisible = value; OnPropertyChanged(nameof(IsVisible)); } }
+        public bool IsVisible { get => _isVisible; set => Set(ref _isVisible, value); }
         private bool _isContainerItem;
-        public bool IsContainerItem { get { return _isContainerItem; } set { _isContainerItem = value; OnPropertyChanged(nameof(IsContainerItem)); } }
+        public bool IsContainerItem { get => _isContainerItem; set => Set(ref _isContainerItem, value); }
         private decimal _totalCost;
-        public decimal TotalCost { get { return _totalCost; } set { _totalCost = value; OnPropertyChanged(nameof(TotalCost)); } }
+        public decimal TotalCost { get => _totalCost; set => Set(ref _totalCost, value); }
         private decimal _discount;
-        public decimal Discount { get { return _discount; } set { _discount = value; OnPropertyChanged(nameof(Discount)); } }
+        public decimal Discount { get => _discount; set => Set(ref _discount, value); }
         private bool _isDelCost;
-        public bool IsDelCost { get { return _isDelCost; } set { _isDelCost = value; OnPropertyChanged(nameof(IsDelCost)); } }
+        public bool IsDelCost { get => _isDelCost; set => Set(ref _isDelCost, value); }
         private int _upsellItemGuid;
-        public int UpsellItemGuid { get { return _upsellItemGuid; } set { _upsellItemGuid = value; OnPropertyChanged(nameof(UpsellItemGuid)); } }
+        public int UpsellItemGuid { get => _upsellItemGuid; set => Set(ref _upsellItemGuid, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private string _invField1;
-        public string InvField1 { get { return _invField1; } set { _invField1 = value; OnPropertyChanged(nameof(InvField1)); } }
+        public string InvField1 { get => _invField1; set => Set(ref _invField1, value); }
         private string _invField2;
-        public string InvField2 { get { return _invField2; } set { _invField2 = value; OnPropertyChanged(nameof(InvField2)); } }
+        public string InvField2 { get => _invField2; set => Set(ref _invField2, value); }
         private string _invField3;
-        public string InvField3 { get { return _invField3; } set { _invField3 = value; OnPropertyChanged(nameof(InvField3)); } }
+        public string InvField3 { get => _invField3; set => Set(ref _invField3, value); }
         private string _invField4;
-        public string InvField4 { get { return _invField4; } set { _invField4 = value; OnPropertyChanged(nameof(InvField4)); } }
+        public string InvField4 { get => _invField4; set => Set(ref _invField4, value); }
         private string _invField5;
-        public string InvField5 { get { return _invField5; } set { _invField5 = value; OnPropertyChanged(nameof(InvField5)); } }
+        public string InvField5 { get => _invField5; set => Set(ref _invField5, value); }
         private string _invField6;
-        public string InvField6 { get { return _invField6; } set { _invField6 = value; OnPropertyChanged(nameof(InvField6)); } }
+        public string InvField6 { get => _invField6; set => Set(ref _invField6, value); }
         private string _previousSalesPerson;
-        public string PreviousSalesPerson { get { return _previousSalesPerson; } set { _previousSalesPerson = value; OnPropertyChanged(nameof(PreviousSalesPerson)); } }
+        public string PreviousSalesPerson { get => _previousSalesPerson; set => Set(ref _previousSalesPerson, value); }
         private string _partExtendedDesc;
-        public string PartExtendedDesc { get { return _partExtendedDesc; } set { _partExtendedDesc = value; OnPropertyChanged(nameof(PartExtendedDesc)); } }
+        public string PartExtendedDesc { get => _partExtendedDesc; set => Set(ref _partExtendedDesc, value); }
         private decimal _itemWeight;
-        public decimal ItemWeight { get { return _itemWeight; } set { _itemWeight = value; OnPropertyChanged(nameof(ItemWeight)); } }
+        public decimal ItemWeight { get => _itemWeight; set => Set(ref _itemWeight, value); }
         private decimal _volumetricWeight;
-        public decimal VolumetricWeight { get { return _volumetricWeight; } set { _volumetricWeight = value; OnPropertyChanged(nameof(VolumetricWeight)); } }
+        public decimal VolumetricWeight { get => _volumetricWeight; set => Set(ref _volumetricWeight, value); }
         private int _imageCount;
-        public int ImageCount { get { return _imageCount; } set { _imageCount = value; OnPropertyChanged(nameof(ImageCount)); } }
+        public int ImageCount { get => _imageCount; set => Set(ref _imageCount, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private int _billingMethod;
-        public int BillingMethod { get { return _billingMethod; } set { _billingMethod = value; OnPropertyChanged(nameof(BillingMethod)); } }
+        public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
         private decimal _costPriceValue;
-        public decimal CostPriceValue { get { return _costPriceValue; } set { _costPriceValue = value; OnPropertyChanged(nameof(CostPriceValue)); } }
+        public decimal CostPriceValue { get => _costPriceValue; set => Set(ref _costPriceValue, value); }
         private string _unitOfMeasureWeight;
-        public string UnitOfMeasureWeight { get { return _unitOfMeasureWeight; } set { _unitOfMeasureWeight = value; OnPropertyChanged(nameof(UnitOfMeasureWeight)); } }
+        public string UnitOfMeasureWeight { get => _unitOfMeasureWeight; set => Set(ref _unitOfMeasureWeight, value); }
         private bool _isContPriceDefault;
-        public bool IsContPriceDefault { get { return _isContPriceDefault; } set { _isContPriceDefault = value; OnPropertyChanged(nameof(IsContPriceDefault)); } }
+        public bool IsContPriceDefault { get => _isContPriceDefault; set => Set(ref _isContPriceDefault, value); }
         private decimal _costPriceTotal;
-        public decimal CostPriceTotal { get { return _costPriceTotal; } set { _costPriceTotal = value; OnPropertyChanged(nameof(CostPriceTotal)); } }
+        public decimal CostPriceTotal { get => _costPriceTotal; set => Set(ref _costPriceTotal, value); }
         private bool _isContPriceOverride;
-        public bool IsContPriceOverride { get { return _isContPriceOverride; } set { _isContPriceOverride = value; OnPropertyChanged(nameof(IsContPriceOverride)); } }
+        public bool IsContPriceOverride { get => _isContPriceOverride; set => Set(ref _isContPriceOverride, value); }
         private string _projectNumber;
-        public string ProjectNumber { get { return _projectNumber; } set { _projectNumber = value; OnPropertyChanged(nameof(ProjectNumber)); } }
+        public string ProjectNumber { get => _projectNumber; set => Set(ref _projectNumber, value); }
     }
 
     public partial class GLEntryHelperEntity : BaseEntity
     {
         private string _linkedAcctTrans_CurrentEarnings;
-        public string LinkedAcctTrans_CurrentEarnings { get { return _linkedAcctTrans_CurrentEarnings; } set { _linkedAcctTrans_CurrentEarnings = value; OnPropertyChanged(nameof(LinkedAcctTrans_CurrentEarnings)); } }
+        public string LinkedAcctTrans_CurrentEarnings { get => _linkedAcctTrans_CurrentEarnings; set => Set(ref _linkedAcctTrans_CurrentEarnings, value); }
         private string _currencyCode;
-        public string CurrencyCode { get { return _currencyCode; } set { _currencyCode = value; OnPropertyChanged(nameof(CurrencyCode)); } }
+        public string CurrencyCode { get => _currencyCode; set => Set(ref _currencyCode, value); }
         private string _inventoryFix;
-        public string InventoryFix { get { return _inventoryFix; } set { _inventoryFix = value; OnPropertyChanged(nameof(InventoryFix)); } }
+        public string InventoryFix { get => _inventoryFix; set => Set(ref _inventoryFix, value); }
         private string _currentUser;
-        public string CurrentUser { get { return _currentUser; } set { _currentUser = value; OnPropertyChanged(nameof(CurrentUser)); } }
+        public string CurrentUser { get => _currentUser; set => Set(ref _currentUser, value); }
         private string _linkedAcctCY_CurrentEarnings;
-        public string LinkedAcctCY_CurrentEarnings { get { return _linkedAcctCY_CurrentEarnings; } set { _linkedAcctCY_CurrentEarnings = value; OnPropertyChanged(nameof(LinkedAcctCY_CurrentEarnings)); } }
+        public string LinkedAcctCY_CurrentEarnings { get => _linkedAcctCY_CurrentEarnings; set => Set(ref _linkedAcctCY_CurrentEarnings, value); }
         private string _linkedAcctCY_RetainedEarnings;
-        public string LinkedAcctCY_RetainedEarnings { get { return _linkedAcctCY_RetainedEarnings; } set { _linkedAcctCY_RetainedEarnings = value; OnPropertyChanged(nameof(LinkedAcctCY_RetainedEarnings)); } }
+        public string LinkedAcctCY_RetainedEarnings { get => _linkedAcctCY_RetainedEarnings; set => Set(ref _linkedAcctCY_RetainedEarnings, value); }
         private string _linkedAcctTrans_CurrencyExchange;
-        public string LinkedAcctTrans_CurrencyExchange { get { return _linkedAcctTrans_CurrencyExchange; } set { _linkedAcctTrans_CurrencyExchange = value; OnPropertyChanged(nameof(LinkedAcctTrans_CurrencyExchange)); } }
+        public string LinkedAcctTrans_CurrencyExchange { get => _linkedAcctTrans_CurrencyExchange; set => Set(ref _linkedAcctTrans_CurrencyExchange, value); }
         private string _linkedAcctTrans_DeliveryAdvice;
-        public string LinkedAcctTrans_DeliveryAdvice { get { return _linkedAcctTrans_DeliveryAdvice; } set { _linkedAcctTrans_DeliveryAdvice = value; OnPropertyChanged(nameof(LinkedAcctTrans_DeliveryAdvice)); } }
+        public string LinkedAcctTrans_DeliveryAdvice { get => _linkedAcctTrans_DeliveryAdvice; set => Set(ref _linkedAcctTrans_DeliveryAdvice, value); }
         private string _linkedAcctCY_Workshop;
-        public string LinkedAcctCY_Workshop { get { return _linkedAcctCY_Workshop; } set { _linkedAcctCY_Workshop = value; OnPropertyChanged(nameof(LinkedAcctCY_Workshop)); } }
+        public string LinkedAcctCY_Workshop { get => _linkedAcctCY_Workshop; set => Set(ref _linkedAcctCY_Workshop, value); }
     }
 
     public partial class GLSegmentEntity : BaseEntity
     {
         private int _intSeg1Length;
-        public int intSeg1Length { get { return _intSeg1Length; } set { _intSeg1Length = value; OnPropertyChanged(nameof(intSeg1Length)); } }
+        public int intSeg1Length { get => _intSeg1Length; set => Set(ref _intSeg1Length, value); }
         private string _strGLAccountSegment;
-        public string strGLAccountSegment { get { return _strGLAccountSegment; } set { _strGLAccountSegment = value; OnPropertyChanged(nameof(strGLAccountSegment)); } }
+        public string strGLAccountSegment { get => _strGLAccountSegment; set => Set(ref _strGLAccountSegment, value); }
         private int _intSeg1Format;
-        public int intSeg1Format { get { return _intSeg1Format; } set { _intSeg1Format = value; OnPropertyChanged(nameof(intSeg1Format)); } }
+        public int intSeg1Format { get => _intSeg1Format; set => Set(ref _intSeg1Format, value); }
     }
 
     public partial class GLSegmentFormatSetupEntity : BaseEntity
@@ -1468,65 +1468,65 @@ namespace Palladium.Entities
     public partial class GLSegmentSetupEntity : BaseEntity
     {
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
     }
 
     public partial class GetAdvanceSearchFormDataSetEntity : BaseEntity
     {
         private string _checkedFilterFieldName;
-        public string CheckedFilterFieldName { get { return _checkedFilterFieldName; } set { _checkedFilterFieldName = value; OnPropertyChanged(nameof(CheckedFilterFieldName)); } }
+        public string CheckedFilterFieldName { get => _checkedFilterFieldName; set => Set(ref _checkedFilterFieldName, value); }
         private int _salesType;
-        public int SalesType { get { return _salesType; } set { _salesType = value; OnPropertyChanged(nameof(SalesType)); } }
+        public int SalesType { get => _salesType; set => Set(ref _salesType, value); }
         private int _purchaseType;
-        public int PurchaseType { get { return _purchaseType; } set { _purchaseType = value; OnPropertyChanged(nameof(PurchaseType)); } }
+        public int PurchaseType { get => _purchaseType; set => Set(ref _purchaseType, value); }
         private int _selectedIndexDocumentShort;
-        public int SelectedIndexDocumentShort { get { return _selectedIndexDocumentShort; } set { _selectedIndexDocumentShort = value; OnPropertyChanged(nameof(SelectedIndexDocumentShort)); } }
+        public int SelectedIndexDocumentShort { get => _selectedIndexDocumentShort; set => Set(ref _selectedIndexDocumentShort, value); }
         private string _searchText;
-        public string SearchText { get { return _searchText; } set { _searchText = value; OnPropertyChanged(nameof(SearchText)); } }
+        public string SearchText { get => _searchText; set => Set(ref _searchText, value); }
         private int _moduleType;
-        public int ModuleType { get { return _moduleType; } set { _moduleType = value; OnPropertyChanged(nameof(ModuleType)); } }
+        public int ModuleType { get => _moduleType; set => Set(ref _moduleType, value); }
         private DateTime? _startDate;
-        public DateTime? StartDate { get { return _startDate; } set { _startDate = value; OnPropertyChanged(nameof(StartDate)); } }
+        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private DateTime _endDate;
-        public DateTime EndDate { get { return _endDate; } set { _endDate = value; OnPropertyChanged(nameof(EndDate)); } }
+        public DateTime EndDate { get => _endDate; set => Set(ref _endDate, value); }
     }
 
     public partial class GetCustomerAdvSearchPickerSetEntity : BaseEntity
     {
         private string _checkedFilterFieldName;
-        public string CheckedFilterFieldName { get { return _checkedFilterFieldName; } set { _checkedFilterFieldName = value; OnPropertyChanged(nameof(CheckedFilterFieldName)); } }
+        public string CheckedFilterFieldName { get => _checkedFilterFieldName; set => Set(ref _checkedFilterFieldName, value); }
         private string _searchText;
-        public string SearchText { get { return _searchText; } set { _searchText = value; OnPropertyChanged(nameof(SearchText)); } }
+        public string SearchText { get => _searchText; set => Set(ref _searchText, value); }
     }
 
     public partial class GetCustomerDataSetEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _custNameInDB;
-        public string CustNameInDB { get { return _custNameInDB; } set { _custNameInDB = value; OnPropertyChanged(nameof(CustNameInDB)); } }
+        public string CustNameInDB { get => _custNameInDB; set => Set(ref _custNameInDB, value); }
         private bool _inActive;
-        public bool InActive { get { return _inActive; } set { _inActive = value; OnPropertyChanged(nameof(InActive)); } }
+        public bool InActive { get => _inActive; set => Set(ref _inActive, value); }
         private bool _bPToolsMode;
-        public bool BPToolsMode { get { return _bPToolsMode; } set { _bPToolsMode = value; OnPropertyChanged(nameof(BPToolsMode)); } }
+        public bool BPToolsMode { get => _bPToolsMode; set => Set(ref _bPToolsMode, value); }
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _childrens;
-        public string Childrens { get { return _childrens; } set { _childrens = value; OnPropertyChanged(nameof(Childrens)); } }
+        public string Childrens { get => _childrens; set => Set(ref _childrens, value); }
     }
 
     public partial class GetInvForecastingSetEntity : BaseEntity
     {
         private bool _isCompanyChecked;
-        public bool IsCompanyChecked { get { return _isCompanyChecked; } set { _isCompanyChecked = value; OnPropertyChanged(nameof(IsCompanyChecked)); } }
+        public bool IsCompanyChecked { get => _isCompanyChecked; set => Set(ref _isCompanyChecked, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private DateTime? _startDate;
-        public DateTime? StartDate { get { return _startDate; } set { _startDate = value; OnPropertyChanged(nameof(StartDate)); } }
+        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private DateTime? _finishDate;
-        public DateTime? FinishDate { get { return _finishDate; } set { _finishDate = value; OnPropertyChanged(nameof(FinishDate)); } }
+        public DateTime? FinishDate { get => _finishDate; set => Set(ref _finishDate, value); }
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
     }
 
     public partial class GetInvInvExtDataEntity : BaseEntity
@@ -1536,98 +1536,98 @@ namespace Palladium.Entities
     public partial class GetPurchaseDocumentSetEntity : BaseEntity
     {
         private int _quotesSelectedIndex;
-        public int QuotesSelectedIndex { get { return _quotesSelectedIndex; } set { _quotesSelectedIndex = value; OnPropertyChanged(nameof(QuotesSelectedIndex)); } }
+        public int QuotesSelectedIndex { get => _quotesSelectedIndex; set => Set(ref _quotesSelectedIndex, value); }
         private string _sqLocation;
-        public string SqLocation { get { return _sqLocation; } set { _sqLocation = value; OnPropertyChanged(nameof(SqLocation)); } }
+        public string SqLocation { get => _sqLocation; set => Set(ref _sqLocation, value); }
         private int _createReturn;
-        public int CreateReturn { get { return _createReturn; } set { _createReturn = value; OnPropertyChanged(nameof(CreateReturn)); } }
+        public int CreateReturn { get => _createReturn; set => Set(ref _createReturn, value); }
         private int _locationSelectedIndex;
-        public int LocationSelectedIndex { get { return _locationSelectedIndex; } set { _locationSelectedIndex = value; OnPropertyChanged(nameof(LocationSelectedIndex)); } }
+        public int LocationSelectedIndex { get => _locationSelectedIndex; set => Set(ref _locationSelectedIndex, value); }
         private int _departmentSelectedIndex;
-        public int DepartmentSelectedIndex { get { return _departmentSelectedIndex; } set { _departmentSelectedIndex = value; OnPropertyChanged(nameof(DepartmentSelectedIndex)); } }
+        public int DepartmentSelectedIndex { get => _departmentSelectedIndex; set => Set(ref _departmentSelectedIndex, value); }
         private int _sqDept;
-        public int SqDept { get { return _sqDept; } set { _sqDept = value; OnPropertyChanged(nameof(SqDept)); } }
+        public int SqDept { get => _sqDept; set => Set(ref _sqDept, value); }
         private decimal _typePOPIToFindEnumValue;
-        public decimal TypePOPIToFindEnumValue { get { return _typePOPIToFindEnumValue; } set { _typePOPIToFindEnumValue = value; OnPropertyChanged(nameof(TypePOPIToFindEnumValue)); } }
+        public decimal TypePOPIToFindEnumValue { get => _typePOPIToFindEnumValue; set => Set(ref _typePOPIToFindEnumValue, value); }
         private bool _isCriteriaWorkflow;
-        public bool IsCriteriaWorkflow { get { return _isCriteriaWorkflow; } set { _isCriteriaWorkflow = value; OnPropertyChanged(nameof(IsCriteriaWorkflow)); } }
+        public bool IsCriteriaWorkflow { get => _isCriteriaWorkflow; set => Set(ref _isCriteriaWorkflow, value); }
         private DateTime _documentStartDate;
-        public DateTime DocumentStartDate { get { return _documentStartDate; } set { _documentStartDate = value; OnPropertyChanged(nameof(DocumentStartDate)); } }
+        public DateTime DocumentStartDate { get => _documentStartDate; set => Set(ref _documentStartDate, value); }
         private DateTime _documentEndDate;
-        public DateTime DocumentEndDate { get { return _documentEndDate; } set { _documentEndDate = value; OnPropertyChanged(nameof(DocumentEndDate)); } }
+        public DateTime DocumentEndDate { get => _documentEndDate; set => Set(ref _documentEndDate, value); }
         private bool _isFilter;
-        public bool IsFilter { get { return _isFilter; } set { _isFilter = value; OnPropertyChanged(nameof(IsFilter)); } }
+        public bool IsFilter { get => _isFilter; set => Set(ref _isFilter, value); }
         private string _vendorNameLabel;
-        public string VendorNameLabel { get { return _vendorNameLabel; } set { _vendorNameLabel = value; OnPropertyChanged(nameof(VendorNameLabel)); } }
+        public string VendorNameLabel { get => _vendorNameLabel; set => Set(ref _vendorNameLabel, value); }
     }
 
     public partial class GetSerialNumbersAlreadyExistsEntity : BaseEntity
     {
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private string _statusExt;
-        public string StatusExt { get { return _statusExt; } set { _statusExt = value; OnPropertyChanged(nameof(StatusExt)); } }
+        public string StatusExt { get => _statusExt; set => Set(ref _statusExt, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _serialNumberCount;
-        public string SerialNumberCount { get { return _serialNumberCount; } set { _serialNumberCount = value; OnPropertyChanged(nameof(SerialNumberCount)); } }
+        public string SerialNumberCount { get => _serialNumberCount; set => Set(ref _serialNumberCount, value); }
         private string _docNumberExt;
-        public string DocNumberExt { get { return _docNumberExt; } set { _docNumberExt = value; OnPropertyChanged(nameof(DocNumberExt)); } }
+        public string DocNumberExt { get => _docNumberExt; set => Set(ref _docNumberExt, value); }
     }
 
     public partial class GetVendorAdvSearchPickerSetEntity : BaseEntity
     {
         private string _checkedFilterFieldName;
-        public string CheckedFilterFieldName { get { return _checkedFilterFieldName; } set { _checkedFilterFieldName = value; OnPropertyChanged(nameof(CheckedFilterFieldName)); } }
+        public string CheckedFilterFieldName { get => _checkedFilterFieldName; set => Set(ref _checkedFilterFieldName, value); }
         private string _searchText;
-        public string SearchText { get { return _searchText; } set { _searchText = value; OnPropertyChanged(nameof(SearchText)); } }
+        public string SearchText { get => _searchText; set => Set(ref _searchText, value); }
     }
 
     public partial class GetVendorPickerFormDataSetEntity : BaseEntity
     {
         private string _sQCurrency;
-        public string SQCurrency { get { return _sQCurrency; } set { _sQCurrency = value; OnPropertyChanged(nameof(SQCurrency)); } }
+        public string SQCurrency { get => _sQCurrency; set => Set(ref _sQCurrency, value); }
         private bool _isActive;
-        public bool IsActive { get { return _isActive; } set { _isActive = value; OnPropertyChanged(nameof(IsActive)); } }
+        public bool IsActive { get => _isActive; set => Set(ref _isActive, value); }
         private bool _isInvoice;
-        public bool IsInvoice { get { return _isInvoice; } set { _isInvoice = value; OnPropertyChanged(nameof(IsInvoice)); } }
+        public bool IsInvoice { get => _isInvoice; set => Set(ref _isInvoice, value); }
         private string _homeCurrencyCode;
-        public string HomeCurrencyCode { get { return _homeCurrencyCode; } set { _homeCurrencyCode = value; OnPropertyChanged(nameof(HomeCurrencyCode)); } }
+        public string HomeCurrencyCode { get => _homeCurrencyCode; set => Set(ref _homeCurrencyCode, value); }
         private string _sQUserName;
-        public string SQUserName { get { return _sQUserName; } set { _sQUserName = value; OnPropertyChanged(nameof(SQUserName)); } }
+        public string SQUserName { get => _sQUserName; set => Set(ref _sQUserName, value); }
         private int _option;
-        public int Option { get { return _option; } set { _option = value; OnPropertyChanged(nameof(Option)); } }
+        public int Option { get => _option; set => Set(ref _option, value); }
     }
 
     public partial class HPContractAmountEntity : BaseEntity
     {
         private string _payments;
-        public string Payments { get { return _payments; } set { _payments = value; OnPropertyChanged(nameof(Payments)); } }
+        public string Payments { get => _payments; set => Set(ref _payments, value); }
         private string _penaltyArrears;
-        public string PenaltyArrears { get { return _penaltyArrears; } set { _penaltyArrears = value; OnPropertyChanged(nameof(PenaltyArrears)); } }
+        public string PenaltyArrears { get => _penaltyArrears; set => Set(ref _penaltyArrears, value); }
     }
 
     public partial class HPEnquiryEntity : BaseEntity
     {
         private decimal _totalDue;
-        public decimal TotalDue { get { return _totalDue; } set { _totalDue = value; OnPropertyChanged(nameof(TotalDue)); } }
+        public decimal TotalDue { get => _totalDue; set => Set(ref _totalDue, value); }
         private decimal _availableDiscount;
-        public decimal AvailableDiscount { get { return _availableDiscount; } set { _availableDiscount = value; OnPropertyChanged(nameof(AvailableDiscount)); } }
+        public decimal AvailableDiscount { get => _availableDiscount; set => Set(ref _availableDiscount, value); }
         private decimal _balance;
-        public decimal Balance { get { return _balance; } set { _balance = value; OnPropertyChanged(nameof(Balance)); } }
+        public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private int _period;
-        public int Period { get { return _period; } set { _period = value; OnPropertyChanged(nameof(Period)); } }
+        public int Period { get => _period; set => Set(ref _period, value); }
         private decimal _from;
-        public decimal From { get { return _from; } set { _from = value; OnPropertyChanged(nameof(From)); } }
+        public decimal From { get => _from; set => Set(ref _from, value); }
         private string _to;
-        public string To { get { return _to; } set { _to = value; OnPropertyChanged(nameof(To)); } }
+        public string To { get => _to; set => Set(ref _to, value); }
         private decimal _earlySettlement;
-        public decimal EarlySettlement { get { return _earlySettlement; } set { _earlySettlement = value; OnPropertyChanged(nameof(EarlySettlement)); } }
+        public decimal EarlySettlement { get => _earlySettlement; set => Set(ref _earlySettlement, value); }
     }
 }

@@ -30,417 +30,417 @@ namespace Palladium.Entities
     public partial class POApprovalsDocLimitEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _preferredNotification;
-        public string PreferredNotification { get { return _preferredNotification; } set { _preferredNotification = value; OnPropertyChanged(nameof(PreferredNotification)); } }
+        public string PreferredNotification { get => _preferredNotification; set => Set(ref _preferredNotification, value); }
         private string _approverType;
-        public string ApproverType { get { return _approverType; } set { _approverType = value; OnPropertyChanged(nameof(ApproverType)); } }
+        public string ApproverType { get => _approverType; set => Set(ref _approverType, value); }
         private decimal _docLimitIncl;
-        public decimal DocLimitIncl { get { return _docLimitIncl; } set { _docLimitIncl = value; OnPropertyChanged(nameof(DocLimitIncl)); } }
+        public decimal DocLimitIncl { get => _docLimitIncl; set => Set(ref _docLimitIncl, value); }
         private bool _isInsert;
-        public bool IsInsert { get { return _isInsert; } set { _isInsert = value; OnPropertyChanged(nameof(IsInsert)); } }
+        public bool IsInsert { get => _isInsert; set => Set(ref _isInsert, value); }
         private string _displayDocLimitIncl;
-        public string DisplayDocLimitIncl { get { return _displayDocLimitIncl; } set { _displayDocLimitIncl = value; OnPropertyChanged(nameof(DisplayDocLimitIncl)); } }
+        public string DisplayDocLimitIncl { get => _displayDocLimitIncl; set => Set(ref _displayDocLimitIncl, value); }
     }
 
     public partial class PODocsAwaitingApprovalEntity : BaseEntity
     {
         private string _documentID;
-        public string DocumentID { get { return _documentID; } set { _documentID = value; OnPropertyChanged(nameof(DocumentID)); } }
+        public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private decimal _documentTotal;
-        public decimal DocumentTotal { get { return _documentTotal; } set { _documentTotal = value; OnPropertyChanged(nameof(DocumentTotal)); } }
+        public decimal DocumentTotal { get => _documentTotal; set => Set(ref _documentTotal, value); }
         private DateTime _date;
-        public DateTime Date { get { return _date; } set { _date = value; OnPropertyChanged(nameof(Date)); } }
+        public DateTime Date { get => _date; set => Set(ref _date, value); }
     }
 
     public partial class POSDispEntity : BaseEntity
     {
         private string _machine;
-        public string Machine { get { return _machine; } set { _machine = value; OnPropertyChanged(nameof(Machine)); } }
+        public string Machine { get => _machine; set => Set(ref _machine, value); }
         private string _waitText1;
-        public string WaitText1 { get { return _waitText1; } set { _waitText1 = value; OnPropertyChanged(nameof(WaitText1)); } }
+        public string WaitText1 { get => _waitText1; set => Set(ref _waitText1, value); }
         private string _waitText2;
-        public string WaitText2 { get { return _waitText2; } set { _waitText2 = value; OnPropertyChanged(nameof(WaitText2)); } }
+        public string WaitText2 { get => _waitText2; set => Set(ref _waitText2, value); }
         private string _cOMPort;
-        public string COMPort { get { return _cOMPort; } set { _cOMPort = value; OnPropertyChanged(nameof(COMPort)); } }
+        public string COMPort { get => _cOMPort; set => Set(ref _cOMPort, value); }
     }
 
     public partial class POSOptEntity : BaseEntity
     {
         private decimal _dCRounding;
-        public decimal DCRounding { get { return _dCRounding; } set { _dCRounding = value; OnPropertyChanged(nameof(DCRounding)); } }
+        public decimal DCRounding { get => _dCRounding; set => Set(ref _dCRounding, value); }
         private string _eRPPassword;
-        public string ERPPassword { get { return _eRPPassword; } set { _eRPPassword = value; OnPropertyChanged(nameof(ERPPassword)); } }
+        public string ERPPassword { get => _eRPPassword; set => Set(ref _eRPPassword, value); }
         private bool _eRPAR;
-        public bool ERPAR { get { return _eRPAR; } set { _eRPAR = value; OnPropertyChanged(nameof(ERPAR)); } }
+        public bool ERPAR { get => _eRPAR; set => Set(ref _eRPAR, value); }
         private bool _activateERPIntegration;
-        public bool ActivateERPIntegration { get { return _activateERPIntegration; } set { _activateERPIntegration = value; OnPropertyChanged(nameof(ActivateERPIntegration)); } }
+        public bool ActivateERPIntegration { get => _activateERPIntegration; set => Set(ref _activateERPIntegration, value); }
         private string _eRPSystem;
-        public string ERPSystem { get { return _eRPSystem; } set { _eRPSystem = value; OnPropertyChanged(nameof(ERPSystem)); } }
+        public string ERPSystem { get => _eRPSystem; set => Set(ref _eRPSystem, value); }
         private int _processingMode;
-        public int ProcessingMode { get { return _processingMode; } set { _processingMode = value; OnPropertyChanged(nameof(ProcessingMode)); } }
+        public int ProcessingMode { get => _processingMode; set => Set(ref _processingMode, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _posPricelist;
-        public string PosPricelist { get { return _posPricelist; } set { _posPricelist = value; OnPropertyChanged(nameof(PosPricelist)); } }
+        public string PosPricelist { get => _posPricelist; set => Set(ref _posPricelist, value); }
         private bool _inverseDisablePOS;
-        public bool InverseDisablePOS { get { return _inverseDisablePOS; } set { _inverseDisablePOS = value; OnPropertyChanged(nameof(InverseDisablePOS)); } }
+        public bool InverseDisablePOS { get => _inverseDisablePOS; set => Set(ref _inverseDisablePOS, value); }
         private string _eRPURL;
-        public string ERPURL { get { return _eRPURL; } set { _eRPURL = value; OnPropertyChanged(nameof(ERPURL)); } }
+        public string ERPURL { get => _eRPURL; set => Set(ref _eRPURL, value); }
         private string _eRPUser;
-        public string ERPUser { get { return _eRPUser; } set { _eRPUser = value; OnPropertyChanged(nameof(ERPUser)); } }
+        public string ERPUser { get => _eRPUser; set => Set(ref _eRPUser, value); }
         private string _embType;
-        public string EmbType { get { return _embType; } set { _embType = value; OnPropertyChanged(nameof(EmbType)); } }
+        public string EmbType { get => _embType; set => Set(ref _embType, value); }
         private bool _usePosPricelist;
-        public bool UsePosPricelist { get { return _usePosPricelist; } set { _usePosPricelist = value; OnPropertyChanged(nameof(UsePosPricelist)); } }
+        public bool UsePosPricelist { get => _usePosPricelist; set => Set(ref _usePosPricelist, value); }
         private string _embFlag;
-        public string EmbFlag { get { return _embFlag; } set { _embFlag = value; OnPropertyChanged(nameof(EmbFlag)); } }
+        public string EmbFlag { get => _embFlag; set => Set(ref _embFlag, value); }
         private bool _isDCRounding;
-        public bool IsDCRounding { get { return _isDCRounding; } set { _isDCRounding = value; OnPropertyChanged(nameof(IsDCRounding)); } }
+        public bool IsDCRounding { get => _isDCRounding; set => Set(ref _isDCRounding, value); }
         private bool _allowAcctSales;
-        public bool AllowAcctSales { get { return _allowAcctSales; } set { _allowAcctSales = value; OnPropertyChanged(nameof(AllowAcctSales)); } }
+        public bool AllowAcctSales { get => _allowAcctSales; set => Set(ref _allowAcctSales, value); }
         private bool _cashMode;
-        public bool CashMode { get { return _cashMode; } set { _cashMode = value; OnPropertyChanged(nameof(CashMode)); } }
+        public bool CashMode { get => _cashMode; set => Set(ref _cashMode, value); }
         private bool _embeddedEnabled;
-        public bool EmbeddedEnabled { get { return _embeddedEnabled; } set { _embeddedEnabled = value; OnPropertyChanged(nameof(EmbeddedEnabled)); } }
+        public bool EmbeddedEnabled { get => _embeddedEnabled; set => Set(ref _embeddedEnabled, value); }
         private bool _disablePOS;
-        public bool DisablePOS { get { return _disablePOS; } set { _disablePOS = value; OnPropertyChanged(nameof(DisablePOS)); } }
+        public bool DisablePOS { get => _disablePOS; set => Set(ref _disablePOS, value); }
         private DateTime _lastUpdatedSynchTime;
-        public DateTime LastUpdatedSynchTime { get { return _lastUpdatedSynchTime; } set { _lastUpdatedSynchTime = value; OnPropertyChanged(nameof(LastUpdatedSynchTime)); } }
+        public DateTime LastUpdatedSynchTime { get => _lastUpdatedSynchTime; set => Set(ref _lastUpdatedSynchTime, value); }
         private bool _eRPPOS;
-        public bool ERPPOS { get { return _eRPPOS; } set { _eRPPOS = value; OnPropertyChanged(nameof(ERPPOS)); } }
+        public bool ERPPOS { get => _eRPPOS; set => Set(ref _eRPPOS, value); }
         private bool _pOSAIBC;
-        public bool POSAIBC { get { return _pOSAIBC; } set { _pOSAIBC = value; OnPropertyChanged(nameof(POSAIBC)); } }
+        public bool POSAIBC { get => _pOSAIBC; set => Set(ref _pOSAIBC, value); }
         private bool _isDropWarn;
-        public bool IsDropWarn { get { return _isDropWarn; } set { _isDropWarn = value; OnPropertyChanged(nameof(IsDropWarn)); } }
+        public bool IsDropWarn { get => _isDropWarn; set => Set(ref _isDropWarn, value); }
         private bool _isDropReq;
-        public bool IsDropReq { get { return _isDropReq; } set { _isDropReq = value; OnPropertyChanged(nameof(IsDropReq)); } }
+        public bool IsDropReq { get => _isDropReq; set => Set(ref _isDropReq, value); }
         private decimal _dropWarn;
-        public decimal DropWarn { get { return _dropWarn; } set { _dropWarn = value; OnPropertyChanged(nameof(DropWarn)); } }
+        public decimal DropWarn { get => _dropWarn; set => Set(ref _dropWarn, value); }
         private decimal _dropReq;
-        public decimal DropReq { get { return _dropReq; } set { _dropReq = value; OnPropertyChanged(nameof(DropReq)); } }
+        public decimal DropReq { get => _dropReq; set => Set(ref _dropReq, value); }
         private string _embBarSt;
-        public string EmbBarSt { get { return _embBarSt; } set { _embBarSt = value; OnPropertyChanged(nameof(EmbBarSt)); } }
+        public string EmbBarSt { get => _embBarSt; set => Set(ref _embBarSt, value); }
         private int _embBarEnd;
-        public int EmbBarEnd { get { return _embBarEnd; } set { _embBarEnd = value; OnPropertyChanged(nameof(EmbBarEnd)); } }
+        public int EmbBarEnd { get => _embBarEnd; set => Set(ref _embBarEnd, value); }
         private string _embQtySt;
-        public string EmbQtySt { get { return _embQtySt; } set { _embQtySt = value; OnPropertyChanged(nameof(EmbQtySt)); } }
+        public string EmbQtySt { get => _embQtySt; set => Set(ref _embQtySt, value); }
         private int _embQtyEnd;
-        public int EmbQtyEnd { get { return _embQtyEnd; } set { _embQtyEnd = value; OnPropertyChanged(nameof(EmbQtyEnd)); } }
+        public int EmbQtyEnd { get => _embQtyEnd; set => Set(ref _embQtyEnd, value); }
         private string _embPriceSt;
-        public string EmbPriceSt { get { return _embPriceSt; } set { _embPriceSt = value; OnPropertyChanged(nameof(EmbPriceSt)); } }
+        public string EmbPriceSt { get => _embPriceSt; set => Set(ref _embPriceSt, value); }
         private int _embPriceEnd;
-        public int EmbPriceEnd { get { return _embPriceEnd; } set { _embPriceEnd = value; OnPropertyChanged(nameof(EmbPriceEnd)); } }
+        public int EmbPriceEnd { get => _embPriceEnd; set => Set(ref _embPriceEnd, value); }
         private int _numberOfHoursFromLastSynch;
-        public int NumberOfHoursFromLastSynch { get { return _numberOfHoursFromLastSynch; } set { _numberOfHoursFromLastSynch = value; OnPropertyChanged(nameof(NumberOfHoursFromLastSynch)); } }
+        public int NumberOfHoursFromLastSynch { get => _numberOfHoursFromLastSynch; set => Set(ref _numberOfHoursFromLastSynch, value); }
     }
 
     public partial class PastelConvGLTransactionsEntity : BaseEntity
     {
         private string _selection;
-        public string Selection { get { return _selection; } set { _selection = value; OnPropertyChanged(nameof(Selection)); } }
+        public string Selection { get => _selection; set => Set(ref _selection, value); }
         private DateTime? _lastYearBegan;
-        public DateTime? LastYearBegan { get { return _lastYearBegan; } set { _lastYearBegan = value; OnPropertyChanged(nameof(LastYearBegan)); } }
+        public DateTime? LastYearBegan { get => _lastYearBegan; set => Set(ref _lastYearBegan, value); }
         private DateTime? _lastYearEnd;
-        public DateTime? LastYearEnd { get { return _lastYearEnd; } set { _lastYearEnd = value; OnPropertyChanged(nameof(LastYearEnd)); } }
+        public DateTime? LastYearEnd { get => _lastYearEnd; set => Set(ref _lastYearEnd, value); }
         private string _aPDropDownItem;
-        public string APDropDownItem { get { return _aPDropDownItem; } set { _aPDropDownItem = value; OnPropertyChanged(nameof(APDropDownItem)); } }
+        public string APDropDownItem { get => _aPDropDownItem; set => Set(ref _aPDropDownItem, value); }
         private string _aRDropDownItem;
-        public string ARDropDownItem { get { return _aRDropDownItem; } set { _aRDropDownItem = value; OnPropertyChanged(nameof(ARDropDownItem)); } }
+        public string ARDropDownItem { get => _aRDropDownItem; set => Set(ref _aRDropDownItem, value); }
         private string _aRDropDownText;
-        public string ARDropDownText { get { return _aRDropDownText; } set { _aRDropDownText = value; OnPropertyChanged(nameof(ARDropDownText)); } }
+        public string ARDropDownText { get => _aRDropDownText; set => Set(ref _aRDropDownText, value); }
         private string _aPDropDownText;
-        public string APDropDownText { get { return _aPDropDownText; } set { _aPDropDownText = value; OnPropertyChanged(nameof(APDropDownText)); } }
+        public string APDropDownText { get => _aPDropDownText; set => Set(ref _aPDropDownText, value); }
     }
 
     public partial class PastelConvMapTaxCodeEntity : BaseEntity
     {
         private string _accountAP;
-        public string AccountAP { get { return _accountAP; } set { _accountAP = value; OnPropertyChanged(nameof(AccountAP)); } }
+        public string AccountAP { get => _accountAP; set => Set(ref _accountAP, value); }
         private string _taxName;
-        public string TaxName { get { return _taxName; } set { _taxName = value; OnPropertyChanged(nameof(TaxName)); } }
+        public string TaxName { get => _taxName; set => Set(ref _taxName, value); }
         private string _accountAR;
-        public string AccountAR { get { return _accountAR; } set { _accountAR = value; OnPropertyChanged(nameof(AccountAR)); } }
+        public string AccountAR { get => _accountAR; set => Set(ref _accountAR, value); }
         private string _acctDescPurchases;
-        public string AcctDescPurchases { get { return _acctDescPurchases; } set { _acctDescPurchases = value; OnPropertyChanged(nameof(AcctDescPurchases)); } }
+        public string AcctDescPurchases { get => _acctDescPurchases; set => Set(ref _acctDescPurchases, value); }
         private string _acctDescSales;
-        public string AcctDescSales { get { return _acctDescSales; } set { _acctDescSales = value; OnPropertyChanged(nameof(AcctDescSales)); } }
+        public string AcctDescSales { get => _acctDescSales; set => Set(ref _acctDescSales, value); }
     }
 
     public partial class PaymentPlanDepositEntity : BaseEntity
     {
         private string _paymentTypeName;
-        public string PaymentTypeName { get { return _paymentTypeName; } set { _paymentTypeName = value; OnPropertyChanged(nameof(PaymentTypeName)); } }
+        public string PaymentTypeName { get => _paymentTypeName; set => Set(ref _paymentTypeName, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
     }
 
     public partial class PaymentPlanEntity : BaseEntity
     {
         private int _installmentPeriod;
-        public int InstallmentPeriod { get { return _installmentPeriod; } set { _installmentPeriod = value; OnPropertyChanged(nameof(InstallmentPeriod)); } }
+        public int InstallmentPeriod { get => _installmentPeriod; set => Set(ref _installmentPeriod, value); }
         private decimal _deposit;
-        public decimal Deposit { get { return _deposit; } set { _deposit = value; OnPropertyChanged(nameof(Deposit)); } }
+        public decimal Deposit { get => _deposit; set => Set(ref _deposit, value); }
         private DateTime _firstInstallmentDate;
-        public DateTime FirstInstallmentDate { get { return _firstInstallmentDate; } set { _firstInstallmentDate = value; OnPropertyChanged(nameof(FirstInstallmentDate)); } }
+        public DateTime FirstInstallmentDate { get => _firstInstallmentDate; set => Set(ref _firstInstallmentDate, value); }
         private decimal _installmentAmount;
-        public decimal InstallmentAmount { get { return _installmentAmount; } set { _installmentAmount = value; OnPropertyChanged(nameof(InstallmentAmount)); } }
+        public decimal InstallmentAmount { get => _installmentAmount; set => Set(ref _installmentAmount, value); }
         private decimal _fcPrtn;
-        public decimal FcPrtn { get { return _fcPrtn; } set { _fcPrtn = value; OnPropertyChanged(nameof(FcPrtn)); } }
+        public decimal FcPrtn { get => _fcPrtn; set => Set(ref _fcPrtn, value); }
         private decimal _fcLastPrtn;
-        public decimal FcLastPrtn { get { return _fcLastPrtn; } set { _fcLastPrtn = value; OnPropertyChanged(nameof(FcLastPrtn)); } }
+        public decimal FcLastPrtn { get => _fcLastPrtn; set => Set(ref _fcLastPrtn, value); }
         private decimal _insuranceRate;
-        public decimal InsuranceRate { get { return _insuranceRate; } set { _insuranceRate = value; OnPropertyChanged(nameof(InsuranceRate)); } }
+        public decimal InsuranceRate { get => _insuranceRate; set => Set(ref _insuranceRate, value); }
         private decimal _lastInstallment;
-        public decimal LastInstallment { get { return _lastInstallment; } set { _lastInstallment = value; OnPropertyChanged(nameof(LastInstallment)); } }
+        public decimal LastInstallment { get => _lastInstallment; set => Set(ref _lastInstallment, value); }
         private decimal _interestRate;
-        public decimal InterestRate { get { return _interestRate; } set { _interestRate = value; OnPropertyChanged(nameof(InterestRate)); } }
+        public decimal InterestRate { get => _interestRate; set => Set(ref _interestRate, value); }
         private string _invoiceNr;
-        public string InvoiceNr { get { return _invoiceNr; } set { _invoiceNr = value; OnPropertyChanged(nameof(InvoiceNr)); } }
+        public string InvoiceNr { get => _invoiceNr; set => Set(ref _invoiceNr, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _fcPrtnF;
-        public string FcPrtnF { get { return _fcPrtnF; } set { _fcPrtnF = value; OnPropertyChanged(nameof(FcPrtnF)); } }
+        public string FcPrtnF { get => _fcPrtnF; set => Set(ref _fcPrtnF, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _depositF;
-        public decimal DepositF { get { return _depositF; } set { _depositF = value; OnPropertyChanged(nameof(DepositF)); } }
+        public decimal DepositF { get => _depositF; set => Set(ref _depositF, value); }
         private decimal _installmentAmountF;
-        public decimal InstallmentAmountF { get { return _installmentAmountF; } set { _installmentAmountF = value; OnPropertyChanged(nameof(InstallmentAmountF)); } }
+        public decimal InstallmentAmountF { get => _installmentAmountF; set => Set(ref _installmentAmountF, value); }
         private decimal _lastInstallmentF;
-        public decimal LastInstallmentF { get { return _lastInstallmentF; } set { _lastInstallmentF = value; OnPropertyChanged(nameof(LastInstallmentF)); } }
+        public decimal LastInstallmentF { get => _lastInstallmentF; set => Set(ref _lastInstallmentF, value); }
         private decimal _overdueInterest;
-        public decimal OverdueInterest { get { return _overdueInterest; } set { _overdueInterest = value; OnPropertyChanged(nameof(OverdueInterest)); } }
+        public decimal OverdueInterest { get => _overdueInterest; set => Set(ref _overdueInterest, value); }
         private decimal _totalF;
-        public decimal TotalF { get { return _totalF; } set { _totalF = value; OnPropertyChanged(nameof(TotalF)); } }
+        public decimal TotalF { get => _totalF; set => Set(ref _totalF, value); }
         private decimal _insuranceRateF;
-        public decimal InsuranceRateF { get { return _insuranceRateF; } set { _insuranceRateF = value; OnPropertyChanged(nameof(InsuranceRateF)); } }
+        public decimal InsuranceRateF { get => _insuranceRateF; set => Set(ref _insuranceRateF, value); }
         private string _fcLastPrtnF;
-        public string FcLastPrtnF { get { return _fcLastPrtnF; } set { _fcLastPrtnF = value; OnPropertyChanged(nameof(FcLastPrtnF)); } }
+        public string FcLastPrtnF { get => _fcLastPrtnF; set => Set(ref _fcLastPrtnF, value); }
         private decimal _installSaleTaxCode;
-        public decimal InstallSaleTaxCode { get { return _installSaleTaxCode; } set { _installSaleTaxCode = value; OnPropertyChanged(nameof(InstallSaleTaxCode)); } }
+        public decimal InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _penaltyInterestRate;
-        public decimal PenaltyInterestRate { get { return _penaltyInterestRate; } set { _penaltyInterestRate = value; OnPropertyChanged(nameof(PenaltyInterestRate)); } }
+        public decimal PenaltyInterestRate { get => _penaltyInterestRate; set => Set(ref _penaltyInterestRate, value); }
         private string _invDocID;
-        public string InvDocID { get { return _invDocID; } set { _invDocID = value; OnPropertyChanged(nameof(InvDocID)); } }
+        public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
     }
 
     public partial class PickTicketsDTEntity : BaseEntity
     {
         private decimal _quantityPicked;
-        public decimal QuantityPicked { get { return _quantityPicked; } set { _quantityPicked = value; OnPropertyChanged(nameof(QuantityPicked)); } }
+        public decimal QuantityPicked { get => _quantityPicked; set => Set(ref _quantityPicked, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private List<SerialNumberEntity> _userData;
-        public List<SerialNumberEntity> UserData { get { return _userData; } set { _userData = value; OnPropertyChanged(nameof(UserData)); } }
+        public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private string _pickStatus;
-        public string PickStatus { get { return _pickStatus; } set { _pickStatus = value; OnPropertyChanged(nameof(PickStatus)); } }
+        public string PickStatus { get => _pickStatus; set => Set(ref _pickStatus, value); }
         private bool _isInventorySerialType;
-        public bool IsInventorySerialType { get { return _isInventorySerialType; } set { _isInventorySerialType = value; OnPropertyChanged(nameof(IsInventorySerialType)); } }
+        public bool IsInventorySerialType { get => _isInventorySerialType; set => Set(ref _isInventorySerialType, value); }
         private string _bin;
-        public string Bin { get { return _bin; } set { _bin = value; OnPropertyChanged(nameof(Bin)); } }
+        public string Bin { get => _bin; set => Set(ref _bin, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private decimal _stockQty;
-        public decimal StockQty { get { return _stockQty; } set { _stockQty = value; OnPropertyChanged(nameof(StockQty)); } }
+        public decimal StockQty { get => _stockQty; set => Set(ref _stockQty, value); }
         private string _pkTkDocID;
-        public string PkTkDocID { get { return _pkTkDocID; } set { _pkTkDocID = value; OnPropertyChanged(nameof(PkTkDocID)); } }
+        public string PkTkDocID { get => _pkTkDocID; set => Set(ref _pkTkDocID, value); }
         private string _binCode;
-        public string BinCode { get { return _binCode; } set { _binCode = value; OnPropertyChanged(nameof(BinCode)); } }
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
         private int _rowId;
-        public int RowId { get { return _rowId; } set { _rowId = value; OnPropertyChanged(nameof(RowId)); } }
+        public int RowId { get => _rowId; set => Set(ref _rowId, value); }
         private decimal _sellFromStock;
-        public decimal SellFromStock { get { return _sellFromStock; } set { _sellFromStock = value; OnPropertyChanged(nameof(SellFromStock)); } }
+        public decimal SellFromStock { get => _sellFromStock; set => Set(ref _sellFromStock, value); }
         private decimal _oldQty;
-        public decimal OldQty { get { return _oldQty; } set { _oldQty = value; OnPropertyChanged(nameof(OldQty)); } }
+        public decimal OldQty { get => _oldQty; set => Set(ref _oldQty, value); }
         private int _invSerialTypeID;
-        public int InvSerialTypeID { get { return _invSerialTypeID; } set { _invSerialTypeID = value; OnPropertyChanged(nameof(InvSerialTypeID)); } }
+        public int InvSerialTypeID { get => _invSerialTypeID; set => Set(ref _invSerialTypeID, value); }
         private bool _pickingBin;
-        public bool PickingBin { get { return _pickingBin; } set { _pickingBin = value; OnPropertyChanged(nameof(PickingBin)); } }
+        public bool PickingBin { get => _pickingBin; set => Set(ref _pickingBin, value); }
         private int _serialLotType;
-        public int SerialLotType { get { return _serialLotType; } set { _serialLotType = value; OnPropertyChanged(nameof(SerialLotType)); } }
+        public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isDimensionExist;
-        public bool IsDimensionExist { get { return _isDimensionExist; } set { _isDimensionExist = value; OnPropertyChanged(nameof(IsDimensionExist)); } }
+        public bool IsDimensionExist { get => _isDimensionExist; set => Set(ref _isDimensionExist, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private bool _isMethod;
-        public bool IsMethod { get { return _isMethod; } set { _isMethod = value; OnPropertyChanged(nameof(IsMethod)); } }
+        public bool IsMethod { get => _isMethod; set => Set(ref _isMethod, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
     }
 
     public partial class PickTicketsDTSerialEntity : BaseEntity
     {
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private bool _isExpiryDate;
-        public bool IsExpiryDate { get { return _isExpiryDate; } set { _isExpiryDate = value; OnPropertyChanged(nameof(IsExpiryDate)); } }
+        public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private int _serialLotType;
-        public int SerialLotType { get { return _serialLotType; } set { _serialLotType = value; OnPropertyChanged(nameof(SerialLotType)); } }
+        public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isDimensionExists;
-        public bool IsDimensionExists { get { return _isDimensionExists; } set { _isDimensionExists = value; OnPropertyChanged(nameof(IsDimensionExists)); } }
+        public bool IsDimensionExists { get => _isDimensionExists; set => Set(ref _isDimensionExists, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private string _dimension;
-        public string Dimension { get { return _dimension; } set { _dimension = value; OnPropertyChanged(nameof(Dimension)); } }
+        public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
         private DateTime? _expiryDate;
-        public DateTime? ExpiryDate { get { return _expiryDate; } set { _expiryDate = value; OnPropertyChanged(nameof(ExpiryDate)); } }
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private string _binCode;
-        public string BinCode { get { return _binCode; } set { _binCode = value; OnPropertyChanged(nameof(BinCode)); } }
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private decimal _serialLotQty;
-        public decimal SerialLotQty { get { return _serialLotQty; } set { _serialLotQty = value; OnPropertyChanged(nameof(SerialLotQty)); } }
+        public decimal SerialLotQty { get => _serialLotQty; set => Set(ref _serialLotQty, value); }
         private bool _isMethod;
-        public bool IsMethod { get { return _isMethod; } set { _isMethod = value; OnPropertyChanged(nameof(IsMethod)); } }
+        public bool IsMethod { get => _isMethod; set => Set(ref _isMethod, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _bin;
-        public string Bin { get { return _bin; } set { _bin = value; OnPropertyChanged(nameof(Bin)); } }
+        public string Bin { get => _bin; set => Set(ref _bin, value); }
     }
 
     public partial class PickTicketsEntity : BaseEntity
     {
         private string _picked;
-        public string Picked { get { return _picked; } set { _picked = value; OnPropertyChanged(nameof(Picked)); } }
+        public string Picked { get => _picked; set => Set(ref _picked, value); }
         private bool _isPicked;
-        public bool IsPicked { get { return _isPicked; } set { _isPicked = value; OnPropertyChanged(nameof(IsPicked)); } }
+        public bool IsPicked { get => _isPicked; set => Set(ref _isPicked, value); }
         private string _pkTkDocID;
-        public string PkTkDocID { get { return _pkTkDocID; } set { _pkTkDocID = value; OnPropertyChanged(nameof(PkTkDocID)); } }
+        public string PkTkDocID { get => _pkTkDocID; set => Set(ref _pkTkDocID, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _ordDocID;
-        public string OrdDocID { get { return _ordDocID; } set { _ordDocID = value; OnPropertyChanged(nameof(OrdDocID)); } }
+        public string OrdDocID { get => _ordDocID; set => Set(ref _ordDocID, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private bool _isCleared;
-        public bool IsCleared { get { return _isCleared; } set { _isCleared = value; OnPropertyChanged(nameof(IsCleared)); } }
+        public bool IsCleared { get => _isCleared; set => Set(ref _isCleared, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
     }
 
     public partial class PickTicketsPartialEntity : BaseEntity
     {
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private int _pickTicketID;
-        public int PickTicketID { get { return _pickTicketID; } set { _pickTicketID = value; OnPropertyChanged(nameof(PickTicketID)); } }
+        public int PickTicketID { get => _pickTicketID; set => Set(ref _pickTicketID, value); }
         private int _orderDocID;
-        public int OrderDocID { get { return _orderDocID; } set { _orderDocID = value; OnPropertyChanged(nameof(OrderDocID)); } }
+        public int OrderDocID { get => _orderDocID; set => Set(ref _orderDocID, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
     }
 
     public partial class PivotEntity : BaseEntity
     {
         private string _item;
-        public string Item { get { return _item; } set { _item = value; OnPropertyChanged(nameof(Item)); } }
+        public string Item { get => _item; set => Set(ref _item, value); }
         private string _information;
-        public string Information { get { return _information; } set { _information = value; OnPropertyChanged(nameof(Information)); } }
+        public string Information { get => _information; set => Set(ref _information, value); }
     }
 
     public partial class PriceDataEntity : BaseEntity
     {
         private string _pricelist;
-        public string Pricelist { get { return _pricelist; } set { _pricelist = value; OnPropertyChanged(nameof(Pricelist)); } }
+        public string Pricelist { get => _pricelist; set => Set(ref _pricelist, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
     }
 
     public partial class PriceListByStartEndDateEntity : BaseEntity
     {
         private DateTime? _startDate;
-        public DateTime? StartDate { get { return _startDate; } set { _startDate = value; OnPropertyChanged(nameof(StartDate)); } }
+        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private DateTime _endDate;
-        public DateTime EndDate { get { return _endDate; } set { _endDate = value; OnPropertyChanged(nameof(EndDate)); } }
+        public DateTime EndDate { get => _endDate; set => Set(ref _endDate, value); }
         private decimal _price;
-        public decimal Price { get { return _price; } set { _price = value; OnPropertyChanged(nameof(Price)); } }
+        public decimal Price { get => _price; set => Set(ref _price, value); }
         private bool _isPromotionalPricing;
-        public bool IsPromotionalPricing { get { return _isPromotionalPricing; } set { _isPromotionalPricing = value; OnPropertyChanged(nameof(IsPromotionalPricing)); } }
+        public bool IsPromotionalPricing { get => _isPromotionalPricing; set => Set(ref _isPromotionalPricing, value); }
         private DateTime _promotionalStartDate;
-        public DateTime PromotionalStartDate { get { return _promotionalStartDate; } set { _promotionalStartDate = value; OnPropertyChanged(nameof(PromotionalStartDate)); } }
+        public DateTime PromotionalStartDate { get => _promotionalStartDate; set => Set(ref _promotionalStartDate, value); }
         private DateTime _promotionalEndDate;
-        public DateTime PromotionalEndDate { get { return _promotionalEndDate; } set { _promotionalEndDate = value; OnPropertyChanged(nameof(PromotionalEndDate)); } }
+        public DateTime PromotionalEndDate { get => _promotionalEndDate; set => Set(ref _promotionalEndDate, value); }
         private decimal _promotionalPrice;
-        public decimal PromotionalPrice { get { return _promotionalPrice; } set { _promotionalPrice = value; OnPropertyChanged(nameof(PromotionalPrice)); } }
+        public decimal PromotionalPrice { get => _promotionalPrice; set => Set(ref _promotionalPrice, value); }
         private string _priceList;
-        public string PriceList { get { return _priceList; } set { _priceList = value; OnPropertyChanged(nameof(PriceList)); } }
+        public string PriceList { get => _priceList; set => Set(ref _priceList, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
 
     public partial class PriceListEntity : BaseEntity
     {
         private string _priceList;
-        public string PriceList { get { return _priceList; } set { _priceList = value; OnPropertyChanged(nameof(PriceList)); } }
+        public string PriceList { get => _priceList; set => Set(ref _priceList, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private Guid _priceBasedID;
-        public Guid PriceBasedID { get { return _priceBasedID; } set { _priceBasedID = value; OnPropertyChanged(nameof(PriceBasedID)); } }
+        public Guid PriceBasedID { get => _priceBasedID; set => Set(ref _priceBasedID, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private string _barCode;
-        public string BarCode { get { return _barCode; } set { _barCode = value; OnPropertyChanged(nameof(BarCode)); } }
+        public string BarCode { get => _barCode; set => Set(ref _barCode, value); }
         private decimal _selling;
-        public decimal Selling { get { return _selling; } set { _selling = value; OnPropertyChanged(nameof(Selling)); } }
+        public decimal Selling { get => _selling; set => Set(ref _selling, value); }
         private decimal _sellFromStock;
-        public decimal SellFromStock { get { return _sellFromStock; } set { _sellFromStock = value; OnPropertyChanged(nameof(SellFromStock)); } }
+        public decimal SellFromStock { get => _sellFromStock; set => Set(ref _sellFromStock, value); }
         private decimal _estLocalCost;
-        public decimal EstLocalCost { get { return _estLocalCost; } set { _estLocalCost = value; OnPropertyChanged(nameof(EstLocalCost)); } }
+        public decimal EstLocalCost { get => _estLocalCost; set => Set(ref _estLocalCost, value); }
         private decimal _estImportCost;
-        public decimal EstImportCost { get { return _estImportCost; } set { _estImportCost = value; OnPropertyChanged(nameof(EstImportCost)); } }
+        public decimal EstImportCost { get => _estImportCost; set => Set(ref _estImportCost, value); }
         private bool _isPromotionalPricing;
-        public bool IsPromotionalPricing { get { return _isPromotionalPricing; } set { _isPromotionalPricing = value; OnPropertyChanged(nameof(IsPromotionalPricing)); } }
+        public bool IsPromotionalPricing { get => _isPromotionalPricing; set => Set(ref _isPromotionalPricing, value); }
         private DateTime _promotionalStartDate;
-        public DateTime PromotionalStartDate { get { return _promotionalStartDate; } set { _promotionalStartDate = value; OnPropertyChanged(nameof(PromotionalStartDate)); } }
+        public DateTime PromotionalStartDate { get => _promotionalStartDate; set => Set(ref _promotionalStartDate, value); }
         private DateTime _promotionalEndDate;
-        public DateTime PromotionalEndDate { get { return _promotionalEndDate; } set { _promotionalEndDate = value; OnPropertyChanged(nameof(PromotionalEndDate)); } }
+        public DateTime PromotionalEndDate { get => _promotionalEndDate; set => Set(ref _promotionalEndDate, value); }
         private decimal _promotionalPrice;
-        public decimal PromotionalPrice { get { return _promotionalPrice; } set { _promotionalPrice = value; OnPropertyChanged(nameof(PromotionalPrice)); } }
+        public decimal PromotionalPrice { get => _promotionalPrice; set => Set(ref _promotionalPrice, value); }
     }
 
     public partial class PriceListInfoEntity : BaseEntity
@@ -450,617 +450,617 @@ namespace Palladium.Entities
     public partial class PriceListsByDateEntity : BaseEntity
     {
         private DateTime? _startDate;
-        public DateTime? StartDate { get { return _startDate; } set { _startDate = value; OnPropertyChanged(nameof(StartDate)); } }
+        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private DateTime? _finishDate;
-        public DateTime? FinishDate { get { return _finishDate; } set { _finishDate = value; OnPropertyChanged(nameof(FinishDate)); } }
+        public DateTime? FinishDate { get => _finishDate; set => Set(ref _finishDate, value); }
         private string _priceList;
-        public string PriceList { get { return _priceList; } set { _priceList = value; OnPropertyChanged(nameof(PriceList)); } }
+        public string PriceList { get => _priceList; set => Set(ref _priceList, value); }
         private Guid _priceBasedID;
-        public Guid PriceBasedID { get { return _priceBasedID; } set { _priceBasedID = value; OnPropertyChanged(nameof(PriceBasedID)); } }
+        public Guid PriceBasedID { get => _priceBasedID; set => Set(ref _priceBasedID, value); }
     }
 
     public partial class ProcessContractBillingEntity : BaseEntity
     {
         private string _contDocID;
-        public string ContDocID { get { return _contDocID; } set { _contDocID = value; OnPropertyChanged(nameof(ContDocID)); } }
+        public string ContDocID { get => _contDocID; set => Set(ref _contDocID, value); }
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _displayDelMethod;
-        public string DisplayDelMethod { get { return _displayDelMethod; } set { _displayDelMethod = value; OnPropertyChanged(nameof(DisplayDelMethod)); } }
+        public string DisplayDelMethod { get => _displayDelMethod; set => Set(ref _displayDelMethod, value); }
         private int _delMethod;
-        public int DelMethod { get { return _delMethod; } set { _delMethod = value; OnPropertyChanged(nameof(DelMethod)); } }
+        public int DelMethod { get => _delMethod; set => Set(ref _delMethod, value); }
         private DateTime _nextInvoiceDate;
-        public DateTime NextInvoiceDate { get { return _nextInvoiceDate; } set { _nextInvoiceDate = value; OnPropertyChanged(nameof(NextInvoiceDate)); } }
+        public DateTime NextInvoiceDate { get => _nextInvoiceDate; set => Set(ref _nextInvoiceDate, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
     }
 
     public partial class ProcessDocDTEntity : BaseEntity
     {
         private decimal _autoBuildLRC;
-        public decimal AutoBuildLRC { get { return _autoBuildLRC; } set { _autoBuildLRC = value; OnPropertyChanged(nameof(AutoBuildLRC)); } }
+        public decimal AutoBuildLRC { get => _autoBuildLRC; set => Set(ref _autoBuildLRC, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _jobQty;
-        public decimal JobQty { get { return _jobQty; } set { _jobQty = value; OnPropertyChanged(nameof(JobQty)); } }
+        public decimal JobQty { get => _jobQty; set => Set(ref _jobQty, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private decimal _quotedQty;
-        public decimal QuotedQty { get { return _quotedQty; } set { _quotedQty = value; OnPropertyChanged(nameof(QuotedQty)); } }
+        public decimal QuotedQty { get => _quotedQty; set => Set(ref _quotedQty, value); }
         private decimal _priceEaInc;
-        public decimal PriceEaInc { get { return _priceEaInc; } set { _priceEaInc = value; OnPropertyChanged(nameof(PriceEaInc)); } }
+        public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private decimal _autoBuildMALocDef;
-        public decimal AutoBuildMALocDef { get { return _autoBuildMALocDef; } set { _autoBuildMALocDef = value; OnPropertyChanged(nameof(AutoBuildMALocDef)); } }
+        public decimal AutoBuildMALocDef { get => _autoBuildMALocDef; set => Set(ref _autoBuildMALocDef, value); }
         private decimal _autoBuildMALocation;
-        public decimal AutoBuildMALocation { get { return _autoBuildMALocation; } set { _autoBuildMALocation = value; OnPropertyChanged(nameof(AutoBuildMALocation)); } }
+        public decimal AutoBuildMALocation { get => _autoBuildMALocation; set => Set(ref _autoBuildMALocation, value); }
         private decimal _autoBuildMAMain;
-        public decimal AutoBuildMAMain { get { return _autoBuildMAMain; } set { _autoBuildMAMain = value; OnPropertyChanged(nameof(AutoBuildMAMain)); } }
+        public decimal AutoBuildMAMain { get => _autoBuildMAMain; set => Set(ref _autoBuildMAMain, value); }
         private decimal _sellFromStock;
-        public decimal SellFromStock { get { return _sellFromStock; } set { _sellFromStock = value; OnPropertyChanged(nameof(SellFromStock)); } }
+        public decimal SellFromStock { get => _sellFromStock; set => Set(ref _sellFromStock, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private decimal _eaIncTaxF;
-        public decimal EaIncTaxF { get { return _eaIncTaxF; } set { _eaIncTaxF = value; OnPropertyChanged(nameof(EaIncTaxF)); } }
+        public decimal EaIncTaxF { get => _eaIncTaxF; set => Set(ref _eaIncTaxF, value); }
         private decimal _lineTaxAmt;
-        public decimal LineTaxAmt { get { return _lineTaxAmt; } set { _lineTaxAmt = value; OnPropertyChanged(nameof(LineTaxAmt)); } }
+        public decimal LineTaxAmt { get => _lineTaxAmt; set => Set(ref _lineTaxAmt, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private decimal _lineTaxAmtF;
-        public decimal LineTaxAmtF { get { return _lineTaxAmtF; } set { _lineTaxAmtF = value; OnPropertyChanged(nameof(LineTaxAmtF)); } }
+        public decimal LineTaxAmtF { get => _lineTaxAmtF; set => Set(ref _lineTaxAmtF, value); }
         private string _taxObj;
-        public string TaxObj { get { return _taxObj; } set { _taxObj = value; OnPropertyChanged(nameof(TaxObj)); } }
+        public string TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
         private int _billingMethod;
-        public int BillingMethod { get { return _billingMethod; } set { _billingMethod = value; OnPropertyChanged(nameof(BillingMethod)); } }
+        public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
         private int _transactionFieldID;
-        public int TransactionFieldID { get { return _transactionFieldID; } set { _transactionFieldID = value; OnPropertyChanged(nameof(TransactionFieldID)); } }
+        public int TransactionFieldID { get => _transactionFieldID; set => Set(ref _transactionFieldID, value); }
         private decimal _lineTotInc;
-        public decimal LineTotInc { get { return _lineTotInc; } set { _lineTotInc = value; OnPropertyChanged(nameof(LineTotInc)); } }
+        public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
         private int _itemType;
-        public int ItemType { get { return _itemType; } set { _itemType = value; OnPropertyChanged(nameof(ItemType)); } }
+        public int ItemType { get => _itemType; set => Set(ref _itemType, value); }
         private decimal _lineDiscPerc;
-        public decimal LineDiscPerc { get { return _lineDiscPerc; } set { _lineDiscPerc = value; OnPropertyChanged(nameof(LineDiscPerc)); } }
+        public decimal LineDiscPerc { get => _lineDiscPerc; set => Set(ref _lineDiscPerc, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private bool _isDelCost;
-        public bool IsDelCost { get { return _isDelCost; } set { _isDelCost = value; OnPropertyChanged(nameof(IsDelCost)); } }
+        public bool IsDelCost { get => _isDelCost; set => Set(ref _isDelCost, value); }
         private bool _isInvSerialType;
-        public bool IsInvSerialType { get { return _isInvSerialType; } set { _isInvSerialType = value; OnPropertyChanged(nameof(IsInvSerialType)); } }
+        public bool IsInvSerialType { get => _isInvSerialType; set => Set(ref _isInvSerialType, value); }
         private decimal _lineDiscAmt;
-        public decimal LineDiscAmt { get { return _lineDiscAmt; } set { _lineDiscAmt = value; OnPropertyChanged(nameof(LineDiscAmt)); } }
+        public decimal LineDiscAmt { get => _lineDiscAmt; set => Set(ref _lineDiscAmt, value); }
         private decimal _standardCost;
-        public decimal StandardCost { get { return _standardCost; } set { _standardCost = value; OnPropertyChanged(nameof(StandardCost)); } }
+        public decimal StandardCost { get => _standardCost; set => Set(ref _standardCost, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private decimal _lineDiscAmtF;
-        public decimal LineDiscAmtF { get { return _lineDiscAmtF; } set { _lineDiscAmtF = value; OnPropertyChanged(nameof(LineDiscAmtF)); } }
+        public decimal LineDiscAmtF { get => _lineDiscAmtF; set => Set(ref _lineDiscAmtF, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private string _binCode;
-        public string BinCode { get { return _binCode; } set { _binCode = value; OnPropertyChanged(nameof(BinCode)); } }
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
         private decimal _totIncTaxF;
-        public decimal TotIncTaxF { get { return _totIncTaxF; } set { _totIncTaxF = value; OnPropertyChanged(nameof(TotIncTaxF)); } }
+        public decimal TotIncTaxF { get => _totIncTaxF; set => Set(ref _totIncTaxF, value); }
         private bool _isDiscountTax;
-        public bool IsDiscountTax { get { return _isDiscountTax; } set { _isDiscountTax = value; OnPropertyChanged(nameof(IsDiscountTax)); } }
+        public bool IsDiscountTax { get => _isDiscountTax; set => Set(ref _isDiscountTax, value); }
         private decimal _stockQtyRemain;
-        public decimal StockQtyRemain { get { return _stockQtyRemain; } set { _stockQtyRemain = value; OnPropertyChanged(nameof(StockQtyRemain)); } }
+        public decimal StockQtyRemain { get => _stockQtyRemain; set => Set(ref _stockQtyRemain, value); }
         private string _partExtendedDesc;
-        public string PartExtendedDesc { get { return _partExtendedDesc; } set { _partExtendedDesc = value; OnPropertyChanged(nameof(PartExtendedDesc)); } }
+        public string PartExtendedDesc { get => _partExtendedDesc; set => Set(ref _partExtendedDesc, value); }
         private decimal _buyoutCost;
-        public decimal BuyoutCost { get { return _buyoutCost; } set { _buyoutCost = value; OnPropertyChanged(nameof(BuyoutCost)); } }
+        public decimal BuyoutCost { get => _buyoutCost; set => Set(ref _buyoutCost, value); }
         private decimal _itemWeight;
-        public decimal ItemWeight { get { return _itemWeight; } set { _itemWeight = value; OnPropertyChanged(nameof(ItemWeight)); } }
+        public decimal ItemWeight { get => _itemWeight; set => Set(ref _itemWeight, value); }
         private decimal _volumetricWeight;
-        public decimal VolumetricWeight { get { return _volumetricWeight; } set { _volumetricWeight = value; OnPropertyChanged(nameof(VolumetricWeight)); } }
+        public decimal VolumetricWeight { get => _volumetricWeight; set => Set(ref _volumetricWeight, value); }
         private decimal _autoBuildSC;
-        public decimal AutoBuildSC { get { return _autoBuildSC; } set { _autoBuildSC = value; OnPropertyChanged(nameof(AutoBuildSC)); } }
+        public decimal AutoBuildSC { get => _autoBuildSC; set => Set(ref _autoBuildSC, value); }
         private bool _isAutoBuildSameLoc;
-        public bool IsAutoBuildSameLoc { get { return _isAutoBuildSameLoc; } set { _isAutoBuildSameLoc = value; OnPropertyChanged(nameof(IsAutoBuildSameLoc)); } }
+        public bool IsAutoBuildSameLoc { get => _isAutoBuildSameLoc; set => Set(ref _isAutoBuildSameLoc, value); }
         private decimal _priceEaExc;
-        public decimal PriceEaExc { get { return _priceEaExc; } set { _priceEaExc = value; OnPropertyChanged(nameof(PriceEaExc)); } }
+        public decimal PriceEaExc { get => _priceEaExc; set => Set(ref _priceEaExc, value); }
         private decimal _qtyRemaining;
-        public decimal QtyRemaining { get { return _qtyRemaining; } set { _qtyRemaining = value; OnPropertyChanged(nameof(QtyRemaining)); } }
+        public decimal QtyRemaining { get => _qtyRemaining; set => Set(ref _qtyRemaining, value); }
         private decimal _lineTotExc;
-        public decimal LineTotExc { get { return _lineTotExc; } set { _lineTotExc = value; OnPropertyChanged(nameof(LineTotExc)); } }
+        public decimal LineTotExc { get => _lineTotExc; set => Set(ref _lineTotExc, value); }
         private decimal _priceEaExcF;
-        public decimal PriceEaExcF { get { return _priceEaExcF; } set { _priceEaExcF = value; OnPropertyChanged(nameof(PriceEaExcF)); } }
+        public decimal PriceEaExcF { get => _priceEaExcF; set => Set(ref _priceEaExcF, value); }
         private decimal _lineTotExcF;
-        public decimal LineTotExcF { get { return _lineTotExcF; } set { _lineTotExcF = value; OnPropertyChanged(nameof(LineTotExcF)); } }
+        public decimal LineTotExcF { get => _lineTotExcF; set => Set(ref _lineTotExcF, value); }
         private string _unitOfMeasure;
-        public string UnitOfMeasure { get { return _unitOfMeasure; } set { _unitOfMeasure = value; OnPropertyChanged(nameof(UnitOfMeasure)); } }
+        public string UnitOfMeasure { get => _unitOfMeasure; set => Set(ref _unitOfMeasure, value); }
         private decimal _gPCalc;
-        public decimal GPCalc { get { return _gPCalc; } set { _gPCalc = value; OnPropertyChanged(nameof(GPCalc)); } }
+        public decimal GPCalc { get => _gPCalc; set => Set(ref _gPCalc, value); }
         private string _processDocID;
-        public string ProcessDocID { get { return _processDocID; } set { _processDocID = value; OnPropertyChanged(nameof(ProcessDocID)); } }
+        public string ProcessDocID { get => _processDocID; set => Set(ref _processDocID, value); }
         private decimal _lastPPUnit;
-        public decimal LastPPUnit { get { return _lastPPUnit; } set { _lastPPUnit = value; OnPropertyChanged(nameof(LastPPUnit)); } }
+        public decimal LastPPUnit { get => _lastPPUnit; set => Set(ref _lastPPUnit, value); }
         private int _processDocDTID;
-        public int ProcessDocDTID { get { return _processDocDTID; } set { _processDocDTID = value; OnPropertyChanged(nameof(ProcessDocDTID)); } }
+        public int ProcessDocDTID { get => _processDocDTID; set => Set(ref _processDocDTID, value); }
         private bool _isAutoBuild;
-        public bool IsAutoBuild { get { return _isAutoBuild; } set { _isAutoBuild = value; OnPropertyChanged(nameof(IsAutoBuild)); } }
+        public bool IsAutoBuild { get => _isAutoBuild; set => Set(ref _isAutoBuild, value); }
         private decimal _stockQty;
-        public decimal StockQty { get { return _stockQty; } set { _stockQty = value; OnPropertyChanged(nameof(StockQty)); } }
+        public decimal StockQty { get => _stockQty; set => Set(ref _stockQty, value); }
         private string _projNumber;
-        public string ProjNumber { get { return _projNumber; } set { _projNumber = value; OnPropertyChanged(nameof(ProjNumber)); } }
+        public string ProjNumber { get => _projNumber; set => Set(ref _projNumber, value); }
         private decimal _usedQty;
-        public decimal UsedQty { get { return _usedQty; } set { _usedQty = value; OnPropertyChanged(nameof(UsedQty)); } }
+        public decimal UsedQty { get => _usedQty; set => Set(ref _usedQty, value); }
         private decimal _qtyFromReqvisition;
-        public decimal QtyFromReqvisition { get { return _qtyFromReqvisition; } set { _qtyFromReqvisition = value; OnPropertyChanged(nameof(QtyFromReqvisition)); } }
+        public decimal QtyFromReqvisition { get => _qtyFromReqvisition; set => Set(ref _qtyFromReqvisition, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private string _stockUnit;
-        public string StockUnit { get { return _stockUnit; } set { _stockUnit = value; OnPropertyChanged(nameof(StockUnit)); } }
+        public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private List<SerialNumberEntity> _userData;
-        public List<SerialNumberEntity> UserData { get { return _userData; } set { _userData = value; OnPropertyChanged(nameof(UserData)); } }
+        public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private string _userDataFromRequisition;
-        public string UserDataFromRequisition { get { return _userDataFromRequisition; } set { _userDataFromRequisition = value; OnPropertyChanged(nameof(UserDataFromRequisition)); } }
+        public string UserDataFromRequisition { get => _userDataFromRequisition; set => Set(ref _userDataFromRequisition, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _createdBy;
-        public string CreatedBy { get { return _createdBy; } set { _createdBy = value; OnPropertyChanged(nameof(CreatedBy)); } }
+        public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private string _updatedBy;
-        public string UpdatedBy { get { return _updatedBy; } set { _updatedBy = value; OnPropertyChanged(nameof(UpdatedBy)); } }
+        public string UpdatedBy { get => _updatedBy; set => Set(ref _updatedBy, value); }
         private string _binLocation;
-        public string BinLocation { get { return _binLocation; } set { _binLocation = value; OnPropertyChanged(nameof(BinLocation)); } }
+        public string BinLocation { get => _binLocation; set => Set(ref _binLocation, value); }
         private string _oldLocation;
-        public string OldLocation { get { return _oldLocation; } set { _oldLocation = value; OnPropertyChanged(nameof(OldLocation)); } }
+        public string OldLocation { get => _oldLocation; set => Set(ref _oldLocation, value); }
         private decimal _oldQty;
-        public decimal OldQty { get { return _oldQty; } set { _oldQty = value; OnPropertyChanged(nameof(OldQty)); } }
+        public decimal OldQty { get => _oldQty; set => Set(ref _oldQty, value); }
         private int _rowId;
-        public int RowId { get { return _rowId; } set { _rowId = value; OnPropertyChanged(nameof(RowId)); } }
+        public int RowId { get => _rowId; set => Set(ref _rowId, value); }
         private decimal _invoicedQty;
-        public decimal InvoicedQty { get { return _invoicedQty; } set { _invoicedQty = value; OnPropertyChanged(nameof(InvoicedQty)); } }
+        public decimal InvoicedQty { get => _invoicedQty; set => Set(ref _invoicedQty, value); }
         private string _docLineNumber;
-        public string DocLineNumber { get { return _docLineNumber; } set { _docLineNumber = value; OnPropertyChanged(nameof(DocLineNumber)); } }
+        public string DocLineNumber { get => _docLineNumber; set => Set(ref _docLineNumber, value); }
         private bool _isDeletedRow;
-        public bool IsDeletedRow { get { return _isDeletedRow; } set { _isDeletedRow = value; OnPropertyChanged(nameof(IsDeletedRow)); } }
+        public bool IsDeletedRow { get => _isDeletedRow; set => Set(ref _isDeletedRow, value); }
         private int _entID;
-        public int EntID { get { return _entID; } set { _entID = value; OnPropertyChanged(nameof(EntID)); } }
+        public int EntID { get => _entID; set => Set(ref _entID, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private int _revisionNumber;
-        public int RevisionNumber { get { return _revisionNumber; } set { _revisionNumber = value; OnPropertyChanged(nameof(RevisionNumber)); } }
+        public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
         private List<DateTime> _revisionDate;
-        public List<DateTime> RevisionDate { get { return _revisionDate; } set { _revisionDate = value; OnPropertyChanged(nameof(RevisionDate)); } }
+        public List<DateTime> RevisionDate { get => _revisionDate; set => Set(ref _revisionDate, value); }
     }
 
     public partial class ProcessDocEntity : BaseEntity
     {
         private string _processDocID;
-        public string ProcessDocID { get { return _processDocID; } set { _processDocID = value; OnPropertyChanged(nameof(ProcessDocID)); } }
+        public string ProcessDocID { get => _processDocID; set => Set(ref _processDocID, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private DateTime _requiredDate;
-        public DateTime RequiredDate { get { return _requiredDate; } set { _requiredDate = value; OnPropertyChanged(nameof(RequiredDate)); } }
+        public DateTime RequiredDate { get => _requiredDate; set => Set(ref _requiredDate, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private string _statusTypeCode;
-        public string StatusTypeCode { get { return _statusTypeCode; } set { _statusTypeCode = value; OnPropertyChanged(nameof(StatusTypeCode)); } }
+        public string StatusTypeCode { get => _statusTypeCode; set => Set(ref _statusTypeCode, value); }
         private string _ownerCode;
-        public string OwnerCode { get { return _ownerCode; } set { _ownerCode = value; OnPropertyChanged(nameof(OwnerCode)); } }
+        public string OwnerCode { get => _ownerCode; set => Set(ref _ownerCode, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _technician;
-        public string Technician { get { return _technician; } set { _technician = value; OnPropertyChanged(nameof(Technician)); } }
+        public string Technician { get => _technician; set => Set(ref _technician, value); }
         private DateTime _documentDate;
-        public DateTime DocumentDate { get { return _documentDate; } set { _documentDate = value; OnPropertyChanged(nameof(DocumentDate)); } }
+        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private string _referenceNumber;
-        public string ReferenceNumber { get { return _referenceNumber; } set { _referenceNumber = value; OnPropertyChanged(nameof(ReferenceNumber)); } }
+        public string ReferenceNumber { get => _referenceNumber; set => Set(ref _referenceNumber, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _serviceableItemCode;
-        public string ServiceableItemCode { get { return _serviceableItemCode; } set { _serviceableItemCode = value; OnPropertyChanged(nameof(ServiceableItemCode)); } }
+        public string ServiceableItemCode { get => _serviceableItemCode; set => Set(ref _serviceableItemCode, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private decimal _discAmt;
-        public decimal DiscAmt { get { return _discAmt; } set { _discAmt = value; OnPropertyChanged(nameof(DiscAmt)); } }
+        public decimal DiscAmt { get => _discAmt; set => Set(ref _discAmt, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private decimal _deliveryCost;
-        public decimal DeliveryCost { get { return _deliveryCost; } set { _deliveryCost = value; OnPropertyChanged(nameof(DeliveryCost)); } }
+        public decimal DeliveryCost { get => _deliveryCost; set => Set(ref _deliveryCost, value); }
         private decimal _subTotalF;
-        public decimal SubTotalF { get { return _subTotalF; } set { _subTotalF = value; OnPropertyChanged(nameof(SubTotalF)); } }
+        public decimal SubTotalF { get => _subTotalF; set => Set(ref _subTotalF, value); }
         private decimal _discAmtF;
-        public decimal DiscAmtF { get { return _discAmtF; } set { _discAmtF = value; OnPropertyChanged(nameof(DiscAmtF)); } }
+        public decimal DiscAmtF { get => _discAmtF; set => Set(ref _discAmtF, value); }
         private decimal _vATF;
-        public decimal VATF { get { return _vATF; } set { _vATF = value; OnPropertyChanged(nameof(VATF)); } }
+        public decimal VATF { get => _vATF; set => Set(ref _vATF, value); }
         private decimal _totalF;
-        public decimal TotalF { get { return _totalF; } set { _totalF = value; OnPropertyChanged(nameof(TotalF)); } }
+        public decimal TotalF { get => _totalF; set => Set(ref _totalF, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _deliveryCostF;
-        public decimal DeliveryCostF { get { return _deliveryCostF; } set { _deliveryCostF = value; OnPropertyChanged(nameof(DeliveryCostF)); } }
+        public decimal DeliveryCostF { get => _deliveryCostF; set => Set(ref _deliveryCostF, value); }
         private bool _isInternalAsset;
-        public bool IsInternalAsset { get { return _isInternalAsset; } set { _isInternalAsset = value; OnPropertyChanged(nameof(IsInternalAsset)); } }
+        public bool IsInternalAsset { get => _isInternalAsset; set => Set(ref _isInternalAsset, value); }
         private string _ownerDetails;
-        public string OwnerDetails { get { return _ownerDetails; } set { _ownerDetails = value; OnPropertyChanged(nameof(OwnerDetails)); } }
+        public string OwnerDetails { get => _ownerDetails; set => Set(ref _ownerDetails, value); }
         private string _customerDetails;
-        public string CustomerDetails { get { return _customerDetails; } set { _customerDetails = value; OnPropertyChanged(nameof(CustomerDetails)); } }
+        public string CustomerDetails { get => _customerDetails; set => Set(ref _customerDetails, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _totalWeight;
-        public decimal TotalWeight { get { return _totalWeight; } set { _totalWeight = value; OnPropertyChanged(nameof(TotalWeight)); } }
+        public decimal TotalWeight { get => _totalWeight; set => Set(ref _totalWeight, value); }
         private decimal _totalVolWeight;
-        public decimal TotalVolWeight { get { return _totalVolWeight; } set { _totalVolWeight = value; OnPropertyChanged(nameof(TotalVolWeight)); } }
+        public decimal TotalVolWeight { get => _totalVolWeight; set => Set(ref _totalVolWeight, value); }
         private string _serviceableItemName;
-        public string ServiceableItemName { get { return _serviceableItemName; } set { _serviceableItemName = value; OnPropertyChanged(nameof(ServiceableItemName)); } }
+        public string ServiceableItemName { get => _serviceableItemName; set => Set(ref _serviceableItemName, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private long _jobTemplateID;
-        public long JobTemplateID { get { return _jobTemplateID; } set { _jobTemplateID = value; OnPropertyChanged(nameof(JobTemplateID)); } }
+        public long JobTemplateID { get => _jobTemplateID; set => Set(ref _jobTemplateID, value); }
         private string _quoteDocID;
-        public string QuoteDocID { get { return _quoteDocID; } set { _quoteDocID = value; OnPropertyChanged(nameof(QuoteDocID)); } }
+        public string QuoteDocID { get => _quoteDocID; set => Set(ref _quoteDocID, value); }
         private bool _cleared;
-        public bool Cleared { get { return _cleared; } set { _cleared = value; OnPropertyChanged(nameof(Cleared)); } }
+        public bool Cleared { get => _cleared; set => Set(ref _cleared, value); }
         private string _assetNumber;
-        public string AssetNumber { get { return _assetNumber; } set { _assetNumber = value; OnPropertyChanged(nameof(AssetNumber)); } }
+        public string AssetNumber { get => _assetNumber; set => Set(ref _assetNumber, value); }
         private string _assetServiceCostAccount;
-        public string AssetServiceCostAccount { get { return _assetServiceCostAccount; } set { _assetServiceCostAccount = value; OnPropertyChanged(nameof(AssetServiceCostAccount)); } }
+        public string AssetServiceCostAccount { get => _assetServiceCostAccount; set => Set(ref _assetServiceCostAccount, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private decimal _inventoryTotal;
-        public decimal InventoryTotal { get { return _inventoryTotal; } set { _inventoryTotal = value; OnPropertyChanged(nameof(InventoryTotal)); } }
+        public decimal InventoryTotal { get => _inventoryTotal; set => Set(ref _inventoryTotal, value); }
         private decimal _labourTotal;
-        public decimal LabourTotal { get { return _labourTotal; } set { _labourTotal = value; OnPropertyChanged(nameof(LabourTotal)); } }
+        public decimal LabourTotal { get => _labourTotal; set => Set(ref _labourTotal, value); }
         private decimal _buyOutsTotal;
-        public decimal BuyOutsTotal { get { return _buyOutsTotal; } set { _buyOutsTotal = value; OnPropertyChanged(nameof(BuyOutsTotal)); } }
+        public decimal BuyOutsTotal { get => _buyOutsTotal; set => Set(ref _buyOutsTotal, value); }
         private decimal _recoveryTotal;
-        public decimal RecoveryTotal { get { return _recoveryTotal; } set { _recoveryTotal = value; OnPropertyChanged(nameof(RecoveryTotal)); } }
+        public decimal RecoveryTotal { get => _recoveryTotal; set => Set(ref _recoveryTotal, value); }
         private string _vATNo;
-        public string VATNo { get { return _vATNo; } set { _vATNo = value; OnPropertyChanged(nameof(VATNo)); } }
+        public string VATNo { get => _vATNo; set => Set(ref _vATNo, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int _docType;
-        public int DocType { get { return _docType; } set { _docType = value; OnPropertyChanged(nameof(DocType)); } }
+        public int DocType { get => _docType; set => Set(ref _docType, value); }
         private decimal _inventoryTotalF;
-        public decimal InventoryTotalF { get { return _inventoryTotalF; } set { _inventoryTotalF = value; OnPropertyChanged(nameof(InventoryTotalF)); } }
+        public decimal InventoryTotalF { get => _inventoryTotalF; set => Set(ref _inventoryTotalF, value); }
         private decimal _labourTotalF;
-        public decimal LabourTotalF { get { return _labourTotalF; } set { _labourTotalF = value; OnPropertyChanged(nameof(LabourTotalF)); } }
+        public decimal LabourTotalF { get => _labourTotalF; set => Set(ref _labourTotalF, value); }
         private decimal _buyOutsTotalF;
-        public decimal BuyOutsTotalF { get { return _buyOutsTotalF; } set { _buyOutsTotalF = value; OnPropertyChanged(nameof(BuyOutsTotalF)); } }
+        public decimal BuyOutsTotalF { get => _buyOutsTotalF; set => Set(ref _buyOutsTotalF, value); }
         private decimal _recoveryTotalF;
-        public decimal RecoveryTotalF { get { return _recoveryTotalF; } set { _recoveryTotalF = value; OnPropertyChanged(nameof(RecoveryTotalF)); } }
+        public decimal RecoveryTotalF { get => _recoveryTotalF; set => Set(ref _recoveryTotalF, value); }
         private bool _printed;
-        public bool Printed { get { return _printed; } set { _printed = value; OnPropertyChanged(nameof(Printed)); } }
+        public bool Printed { get => _printed; set => Set(ref _printed, value); }
         private bool _emailed;
-        public bool Emailed { get { return _emailed; } set { _emailed = value; OnPropertyChanged(nameof(Emailed)); } }
+        public bool Emailed { get => _emailed; set => Set(ref _emailed, value); }
         private int _revisionNumber;
-        public int RevisionNumber { get { return _revisionNumber; } set { _revisionNumber = value; OnPropertyChanged(nameof(RevisionNumber)); } }
+        public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
         private string _subFormated;
-        public string SubFormated { get { return _subFormated; } set { _subFormated = value; OnPropertyChanged(nameof(SubFormated)); } }
+        public string SubFormated { get => _subFormated; set => Set(ref _subFormated, value); }
         private string _vATFormatted;
-        public string VATFormatted { get { return _vATFormatted; } set { _vATFormatted = value; OnPropertyChanged(nameof(VATFormatted)); } }
+        public string VATFormatted { get => _vATFormatted; set => Set(ref _vATFormatted, value); }
         private string _totFormatted;
-        public string TotFormatted { get { return _totFormatted; } set { _totFormatted = value; OnPropertyChanged(nameof(TotFormatted)); } }
+        public string TotFormatted { get => _totFormatted; set => Set(ref _totFormatted, value); }
         private string _discFormatted;
-        public string DiscFormatted { get { return _discFormatted; } set { _discFormatted = value; OnPropertyChanged(nameof(DiscFormatted)); } }
+        public string DiscFormatted { get => _discFormatted; set => Set(ref _discFormatted, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _createdBy;
-        public string CreatedBy { get { return _createdBy; } set { _createdBy = value; OnPropertyChanged(nameof(CreatedBy)); } }
+        public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private string _updatedBy;
-        public string UpdatedBy { get { return _updatedBy; } set { _updatedBy = value; OnPropertyChanged(nameof(UpdatedBy)); } }
+        public string UpdatedBy { get => _updatedBy; set => Set(ref _updatedBy, value); }
         private DateTime _startTime;
-        public DateTime StartTime { get { return _startTime; } set { _startTime = value; OnPropertyChanged(nameof(StartTime)); } }
+        public DateTime StartTime { get => _startTime; set => Set(ref _startTime, value); }
         private DateTime _endTime;
-        public DateTime EndTime { get { return _endTime; } set { _endTime = value; OnPropertyChanged(nameof(EndTime)); } }
+        public DateTime EndTime { get => _endTime; set => Set(ref _endTime, value); }
         private string _subject;
-        public string Subject { get { return _subject; } set { _subject = value; OnPropertyChanged(nameof(Subject)); } }
+        public string Subject { get => _subject; set => Set(ref _subject, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _templateCode;
-        public string TemplateCode { get { return _templateCode; } set { _templateCode = value; OnPropertyChanged(nameof(TemplateCode)); } }
+        public string TemplateCode { get => _templateCode; set => Set(ref _templateCode, value); }
         private int _jobStatus;
-        public int JobStatus { get { return _jobStatus; } set { _jobStatus = value; OnPropertyChanged(nameof(JobStatus)); } }
+        public int JobStatus { get => _jobStatus; set => Set(ref _jobStatus, value); }
         private string _lPO;
-        public string LPO { get { return _lPO; } set { _lPO = value; OnPropertyChanged(nameof(LPO)); } }
+        public string LPO { get => _lPO; set => Set(ref _lPO, value); }
         private string _jobTemplateCode;
-        public string JobTemplateCode { get { return _jobTemplateCode; } set { _jobTemplateCode = value; OnPropertyChanged(nameof(JobTemplateCode)); } }
+        public string JobTemplateCode { get => _jobTemplateCode; set => Set(ref _jobTemplateCode, value); }
         private string _paidByStr;
-        public string PaidByStr { get { return _paidByStr; } set { _paidByStr = value; OnPropertyChanged(nameof(PaidByStr)); } }
+        public string PaidByStr { get => _paidByStr; set => Set(ref _paidByStr, value); }
     }
 
     public partial class ProcessDocREVEntity : BaseEntity
     {
         private string _customerDetails;
-        public string CustomerDetails { get { return _customerDetails; } set { _customerDetails = value; OnPropertyChanged(nameof(CustomerDetails)); } }
+        public string CustomerDetails { get => _customerDetails; set => Set(ref _customerDetails, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private int _entID;
-        public int EntID { get { return _entID; } set { _entID = value; OnPropertyChanged(nameof(EntID)); } }
+        public int EntID { get => _entID; set => Set(ref _entID, value); }
         private string _processDocID;
-        public string ProcessDocID { get { return _processDocID; } set { _processDocID = value; OnPropertyChanged(nameof(ProcessDocID)); } }
+        public string ProcessDocID { get => _processDocID; set => Set(ref _processDocID, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private DateTime _documentDate;
-        public DateTime DocumentDate { get { return _documentDate; } set { _documentDate = value; OnPropertyChanged(nameof(DocumentDate)); } }
+        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
         private string _createdBy;
-        public string CreatedBy { get { return _createdBy; } set { _createdBy = value; OnPropertyChanged(nameof(CreatedBy)); } }
+        public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private int _revisionNumber;
-        public int RevisionNumber { get { return _revisionNumber; } set { _revisionNumber = value; OnPropertyChanged(nameof(RevisionNumber)); } }
+        public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
     }
 
     public partial class ProjectAllocationEntity : BaseEntity
     {
         private string _projNumber;
-        public string ProjNumber { get { return _projNumber; } set { _projNumber = value; OnPropertyChanged(nameof(ProjNumber)); } }
+        public string ProjNumber { get => _projNumber; set => Set(ref _projNumber, value); }
         private string _stage;
-        public string Stage { get { return _stage; } set { _stage = value; OnPropertyChanged(nameof(Stage)); } }
+        public string Stage { get => _stage; set => Set(ref _stage, value); }
         private string _department;
-        public string Department { get { return _department; } set { _department = value; OnPropertyChanged(nameof(Department)); } }
+        public string Department { get => _department; set => Set(ref _department, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
 
     public partial class ProjectsPickerEntity : BaseEntity
     {
         private string _projectNumber;
-        public string ProjectNumber { get { return _projectNumber; } set { _projectNumber = value; OnPropertyChanged(nameof(ProjectNumber)); } }
+        public string ProjectNumber { get => _projectNumber; set => Set(ref _projectNumber, value); }
         private string _statusName;
-        public string StatusName { get { return _statusName; } set { _statusName = value; OnPropertyChanged(nameof(StatusName)); } }
+        public string StatusName { get => _statusName; set => Set(ref _statusName, value); }
         private string _projectName;
-        public string ProjectName { get { return _projectName; } set { _projectName = value; OnPropertyChanged(nameof(ProjectName)); } }
+        public string ProjectName { get => _projectName; set => Set(ref _projectName, value); }
         private string _customerDetail;
-        public string CustomerDetail { get { return _customerDetail; } set { _customerDetail = value; OnPropertyChanged(nameof(CustomerDetail)); } }
+        public string CustomerDetail { get => _customerDetail; set => Set(ref _customerDetail, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _customerDescription;
-        public string CustomerDescription { get { return _customerDescription; } set { _customerDescription = value; OnPropertyChanged(nameof(CustomerDescription)); } }
+        public string CustomerDescription { get => _customerDescription; set => Set(ref _customerDescription, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
     }
 
     public partial class ProvinceEntity : BaseEntity
     {
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _provinceOld;
-        public string ProvinceOld { get { return _provinceOld; } set { _provinceOld = value; OnPropertyChanged(nameof(ProvinceOld)); } }
+        public string ProvinceOld { get => _provinceOld; set => Set(ref _provinceOld, value); }
         private int _provinceId;
-        public int ProvinceId { get { return _provinceId; } set { _provinceId = value; OnPropertyChanged(nameof(ProvinceId)); } }
+        public int ProvinceId { get => _provinceId; set => Set(ref _provinceId, value); }
     }
 
     public partial class PurchaseDocPickerCustomEntity : BaseEntity
     {
         private string _vendorName;
-        public string VendorName { get { return _vendorName; } set { _vendorName = value; OnPropertyChanged(nameof(VendorName)); } }
+        public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
         private string _invPDocID;
-        public string InvPDocID { get { return _invPDocID; } set { _invPDocID = value; OnPropertyChanged(nameof(InvPDocID)); } }
+        public string InvPDocID { get => _invPDocID; set => Set(ref _invPDocID, value); }
         private string _ordPGDocID;
-        public string OrdPGDocID { get { return _ordPGDocID; } set { _ordPGDocID = value; OnPropertyChanged(nameof(OrdPGDocID)); } }
+        public string OrdPGDocID { get => _ordPGDocID; set => Set(ref _ordPGDocID, value); }
         private string _ordPDocID;
-        public string OrdPDocID { get { return _ordPDocID; } set { _ordPDocID = value; OnPropertyChanged(nameof(OrdPDocID)); } }
+        public string OrdPDocID { get => _ordPDocID; set => Set(ref _ordPDocID, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _vendorDescription;
-        public string VendorDescription { get { return _vendorDescription; } set { _vendorDescription = value; OnPropertyChanged(nameof(VendorDescription)); } }
+        public string VendorDescription { get => _vendorDescription; set => Set(ref _vendorDescription, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _ordDocID;
-        public string OrdDocID { get { return _ordDocID; } set { _ordDocID = value; OnPropertyChanged(nameof(OrdDocID)); } }
+        public string OrdDocID { get => _ordDocID; set => Set(ref _ordDocID, value); }
         private string _invDocID;
-        public string InvDocID { get { return _invDocID; } set { _invDocID = value; OnPropertyChanged(nameof(InvDocID)); } }
+        public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _totalF;
-        public decimal TotalF { get { return _totalF; } set { _totalF = value; OnPropertyChanged(nameof(TotalF)); } }
+        public decimal TotalF { get => _totalF; set => Set(ref _totalF, value); }
         private bool _isBookmark;
-        public bool IsBookmark { get { return _isBookmark; } set { _isBookmark = value; OnPropertyChanged(nameof(IsBookmark)); } }
+        public bool IsBookmark { get => _isBookmark; set => Set(ref _isBookmark, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _vendInvNo;
-        public string VendInvNo { get { return _vendInvNo; } set { _vendInvNo = value; OnPropertyChanged(nameof(VendInvNo)); } }
+        public string VendInvNo { get => _vendInvNo; set => Set(ref _vendInvNo, value); }
     }
 
     public partial class PurchasesCopySOSearchGetEntity : BaseEntity
     {
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private decimal _priceEaInc;
-        public decimal PriceEaInc { get { return _priceEaInc; } set { _priceEaInc = value; OnPropertyChanged(nameof(PriceEaInc)); } }
+        public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private decimal _lineDiscPerc;
-        public decimal LineDiscPerc { get { return _lineDiscPerc; } set { _lineDiscPerc = value; OnPropertyChanged(nameof(LineDiscPerc)); } }
+        public decimal LineDiscPerc { get => _lineDiscPerc; set => Set(ref _lineDiscPerc, value); }
         private List<SerialNumberEntity> _userData;
-        public List<SerialNumberEntity> UserData { get { return _userData; } set { _userData = value; OnPropertyChanged(nameof(UserData)); } }
+        public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private int _invOrdDocID;
-        public int InvOrdDocID { get { return _invOrdDocID; } set { _invOrdDocID = value; OnPropertyChanged(nameof(InvOrdDocID)); } }
+        public int InvOrdDocID { get => _invOrdDocID; set => Set(ref _invOrdDocID, value); }
         private decimal _priceEaExc;
-        public decimal PriceEaExc { get { return _priceEaExc; } set { _priceEaExc = value; OnPropertyChanged(nameof(PriceEaExc)); } }
+        public decimal PriceEaExc { get => _priceEaExc; set => Set(ref _priceEaExc, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _extendedDescription;
-        public string ExtendedDescription { get { return _extendedDescription; } set { _extendedDescription = value; OnPropertyChanged(nameof(ExtendedDescription)); } }
+        public string ExtendedDescription { get => _extendedDescription; set => Set(ref _extendedDescription, value); }
         private decimal _lineTaxAmt;
-        public decimal LineTaxAmt { get { return _lineTaxAmt; } set { _lineTaxAmt = value; OnPropertyChanged(nameof(LineTaxAmt)); } }
+        public decimal LineTaxAmt { get => _lineTaxAmt; set => Set(ref _lineTaxAmt, value); }
         private decimal _lineTotInc;
-        public decimal LineTotInc { get { return _lineTotInc; } set { _lineTotInc = value; OnPropertyChanged(nameof(LineTotInc)); } }
+        public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
     }
 
     public partial class PurchasesCopySOSearchSetEntity : BaseEntity
     {
         private int _bookmarkType1;
-        public int BookmarkType1 { get { return _bookmarkType1; } set { _bookmarkType1 = value; OnPropertyChanged(nameof(BookmarkType1)); } }
+        public int BookmarkType1 { get => _bookmarkType1; set => Set(ref _bookmarkType1, value); }
         private int _bookmarkType2;
-        public int BookmarkType2 { get { return _bookmarkType2; } set { _bookmarkType2 = value; OnPropertyChanged(nameof(BookmarkType2)); } }
+        public int BookmarkType2 { get => _bookmarkType2; set => Set(ref _bookmarkType2, value); }
         private int _bookmarkType3;
-        public int BookmarkType3 { get { return _bookmarkType3; } set { _bookmarkType3 = value; OnPropertyChanged(nameof(BookmarkType3)); } }
+        public int BookmarkType3 { get => _bookmarkType3; set => Set(ref _bookmarkType3, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private int _bookmarkIndex;
-        public int BookmarkIndex { get { return _bookmarkIndex; } set { _bookmarkIndex = value; OnPropertyChanged(nameof(BookmarkIndex)); } }
+        public int BookmarkIndex { get => _bookmarkIndex; set => Set(ref _bookmarkIndex, value); }
         private bool _isBookmark;
-        public bool IsBookmark { get { return _isBookmark; } set { _isBookmark = value; OnPropertyChanged(nameof(IsBookmark)); } }
+        public bool IsBookmark { get => _isBookmark; set => Set(ref _isBookmark, value); }
         private string _search;
-        public string Search { get { return _search; } set { _search = value; OnPropertyChanged(nameof(Search)); } }
+        public string Search { get => _search; set => Set(ref _search, value); }
         private int _viewType;
-        public int ViewType { get { return _viewType; } set { _viewType = value; OnPropertyChanged(nameof(ViewType)); } }
+        public int ViewType { get => _viewType; set => Set(ref _viewType, value); }
         private DateTime? _startDate;
-        public DateTime? StartDate { get { return _startDate; } set { _startDate = value; OnPropertyChanged(nameof(StartDate)); } }
+        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private DateTime _endDate;
-        public DateTime EndDate { get { return _endDate; } set { _endDate = value; OnPropertyChanged(nameof(EndDate)); } }
+        public DateTime EndDate { get => _endDate; set => Set(ref _endDate, value); }
         private int _bookmarkType4;
-        public int BookmarkType4 { get { return _bookmarkType4; } set { _bookmarkType4 = value; OnPropertyChanged(nameof(BookmarkType4)); } }
+        public int BookmarkType4 { get => _bookmarkType4; set => Set(ref _bookmarkType4, value); }
         private int _bookmarkType5;
-        public int BookmarkType5 { get { return _bookmarkType5; } set { _bookmarkType5 = value; OnPropertyChanged(nameof(BookmarkType5)); } }
+        public int BookmarkType5 { get => _bookmarkType5; set => Set(ref _bookmarkType5, value); }
         private int _bookmarkType6;
-        public int BookmarkType6 { get { return _bookmarkType6; } set { _bookmarkType6 = value; OnPropertyChanged(nameof(BookmarkType6)); } }
+        public int BookmarkType6 { get => _bookmarkType6; set => Set(ref _bookmarkType6, value); }
         private bool _isARFHQCreatePurchaseOrder;
-        public bool IsARFHQCreatePurchaseOrder { get { return _isARFHQCreatePurchaseOrder; } set { _isARFHQCreatePurchaseOrder = value; OnPropertyChanged(nameof(IsARFHQCreatePurchaseOrder)); } }
+        public bool IsARFHQCreatePurchaseOrder { get => _isARFHQCreatePurchaseOrder; set => Set(ref _isARFHQCreatePurchaseOrder, value); }
         private bool _isWorkOrder;
-        public bool IsWorkOrder { get { return _isWorkOrder; } set { _isWorkOrder = value; OnPropertyChanged(nameof(IsWorkOrder)); } }
+        public bool IsWorkOrder { get => _isWorkOrder; set => Set(ref _isWorkOrder, value); }
         private bool _isInventoryOnly;
-        public bool IsInventoryOnly { get { return _isInventoryOnly; } set { _isInventoryOnly = value; OnPropertyChanged(nameof(IsInventoryOnly)); } }
+        public bool IsInventoryOnly { get => _isInventoryOnly; set => Set(ref _isInventoryOnly, value); }
         private int _filterIndex;
-        public int FilterIndex { get { return _filterIndex; } set { _filterIndex = value; OnPropertyChanged(nameof(FilterIndex)); } }
+        public int FilterIndex { get => _filterIndex; set => Set(ref _filterIndex, value); }
         private string _invDocID;
-        public string InvDocID { get { return _invDocID; } set { _invDocID = value; OnPropertyChanged(nameof(InvDocID)); } }
+        public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
     }
 
     public partial class ReceiptPickerCustomEntity : BaseEntity
     {
         private string _pickedCustomer;
-        public string PickedCustomer { get { return _pickedCustomer; } set { _pickedCustomer = value; OnPropertyChanged(nameof(PickedCustomer)); } }
+        public string PickedCustomer { get => _pickedCustomer; set => Set(ref _pickedCustomer, value); }
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private DateTime _pickerStartDate;
-        public DateTime PickerStartDate { get { return _pickerStartDate; } set { _pickerStartDate = value; OnPropertyChanged(nameof(PickerStartDate)); } }
+        public DateTime PickerStartDate { get => _pickerStartDate; set => Set(ref _pickerStartDate, value); }
         private DateTime _pickerEndDate;
-        public DateTime PickerEndDate { get { return _pickerEndDate; } set { _pickerEndDate = value; OnPropertyChanged(nameof(PickerEndDate)); } }
+        public DateTime PickerEndDate { get => _pickerEndDate; set => Set(ref _pickerEndDate, value); }
     }
 
     public partial class ReceiptStatusEntity : BaseEntity
     {
         private string _invoiceNum;
-        public string InvoiceNum { get { return _invoiceNum; } set { _invoiceNum = value; OnPropertyChanged(nameof(InvoiceNum)); } }
+        public string InvoiceNum { get => _invoiceNum; set => Set(ref _invoiceNum, value); }
         private string _request;
-        public string Request { get { return _request; } set { _request = value; OnPropertyChanged(nameof(Request)); } }
+        public string Request { get => _request; set => Set(ref _request, value); }
         private string _response;
-        public string Response { get { return _response; } set { _response = value; OnPropertyChanged(nameof(Response)); } }
+        public string Response { get => _response; set => Set(ref _response, value); }
         private string _qRcode;
-        public string QRcode { get { return _qRcode; } set { _qRcode = value; OnPropertyChanged(nameof(QRcode)); } }
+        public string QRcode { get => _qRcode; set => Set(ref _qRcode, value); }
         private string _resultCd;
-        public string resultCd { get { return _resultCd; } set { _resultCd = value; OnPropertyChanged(nameof(resultCd)); } }
+        public string resultCd { get => _resultCd; set => Set(ref _resultCd, value); }
     }
 
     public partial class ReceiptsCustomerEntity : BaseEntity
     {
         private decimal _dueAmountIncl;
-        public decimal DueAmountIncl { get { return _dueAmountIncl; } set { _dueAmountIncl = value; OnPropertyChanged(nameof(DueAmountIncl)); } }
+        public decimal DueAmountIncl { get => _dueAmountIncl; set => Set(ref _dueAmountIncl, value); }
         private decimal _receiptAmount;
-        public decimal ReceiptAmount { get { return _receiptAmount; } set { _receiptAmount = value; OnPropertyChanged(nameof(ReceiptAmount)); } }
+        public decimal ReceiptAmount { get => _receiptAmount; set => Set(ref _receiptAmount, value); }
         private decimal _discTaken;
-        public decimal DiscTaken { get { return _discTaken; } set { _discTaken = value; OnPropertyChanged(nameof(DiscTaken)); } }
+        public decimal DiscTaken { get => _discTaken; set => Set(ref _discTaken, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private decimal _dueAmountExcl;
-        public decimal DueAmountExcl { get { return _dueAmountExcl; } set { _dueAmountExcl = value; OnPropertyChanged(nameof(DueAmountExcl)); } }
+        public decimal DueAmountExcl { get => _dueAmountExcl; set => Set(ref _dueAmountExcl, value); }
         private decimal _actHomeAmt;
-        public decimal ActHomeAmt { get { return _actHomeAmt; } set { _actHomeAmt = value; OnPropertyChanged(nameof(ActHomeAmt)); } }
+        public decimal ActHomeAmt { get => _actHomeAmt; set => Set(ref _actHomeAmt, value); }
         private decimal _dueAmtHome;
-        public decimal DueAmtHome { get { return _dueAmtHome; } set { _dueAmtHome = value; OnPropertyChanged(nameof(DueAmtHome)); } }
+        public decimal DueAmtHome { get => _dueAmtHome; set => Set(ref _dueAmtHome, value); }
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private decimal _variance;
-        public decimal Variance { get { return _variance; } set { _variance = value; OnPropertyChanged(nameof(Variance)); } }
+        public decimal Variance { get => _variance; set => Set(ref _variance, value); }
         private decimal _actPrepayAmt;
-        public decimal ActPrepayAmt { get { return _actPrepayAmt; } set { _actPrepayAmt = value; OnPropertyChanged(nameof(ActPrepayAmt)); } }
+        public decimal ActPrepayAmt { get => _actPrepayAmt; set => Set(ref _actPrepayAmt, value); }
         private decimal _invAmount;
-        public decimal InvAmount { get { return _invAmount; } set { _invAmount = value; OnPropertyChanged(nameof(InvAmount)); } }
+        public decimal InvAmount { get => _invAmount; set => Set(ref _invAmount, value); }
         private decimal _discAvailable;
-        public decimal DiscAvailable { get { return _discAvailable; } set { _discAvailable = value; OnPropertyChanged(nameof(DiscAvailable)); } }
+        public decimal DiscAvailable { get => _discAvailable; set => Set(ref _discAvailable, value); }
         private decimal _invAmountF;
-        public decimal InvAmountF { get { return _invAmountF; } set { _invAmountF = value; OnPropertyChanged(nameof(InvAmountF)); } }
+        public decimal InvAmountF { get => _invAmountF; set => Set(ref _invAmountF, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private decimal _wHTax;
-        public decimal WHTax { get { return _wHTax; } set { _wHTax = value; OnPropertyChanged(nameof(WHTax)); } }
+        public decimal WHTax { get => _wHTax; set => Set(ref _wHTax, value); }
         private decimal _receiptsAmt;
-        public decimal ReceiptsAmt { get { return _receiptsAmt; } set { _receiptsAmt = value; OnPropertyChanged(nameof(ReceiptsAmt)); } }
+        public decimal ReceiptsAmt { get => _receiptsAmt; set => Set(ref _receiptsAmt, value); }
         private int _lngID;
-        public int LngID { get { return _lngID; } set { _lngID = value; OnPropertyChanged(nameof(LngID)); } }
+        public int LngID { get => _lngID; set => Set(ref _lngID, value); }
         private decimal _origAmountIncl;
-        public decimal OrigAmountIncl { get { return _origAmountIncl; } set { _origAmountIncl = value; OnPropertyChanged(nameof(OrigAmountIncl)); } }
+        public decimal OrigAmountIncl { get => _origAmountIncl; set => Set(ref _origAmountIncl, value); }
         private string _orderNumber;
-        public string OrderNumber { get { return _orderNumber; } set { _orderNumber = value; OnPropertyChanged(nameof(OrderNumber)); } }
+        public string OrderNumber { get => _orderNumber; set => Set(ref _orderNumber, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _origAmountExcl;
-        public decimal OrigAmountExcl { get { return _origAmountExcl; } set { _origAmountExcl = value; OnPropertyChanged(nameof(OrigAmountExcl)); } }
+        public decimal OrigAmountExcl { get => _origAmountExcl; set => Set(ref _origAmountExcl, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
         private decimal _origHome;
-        public decimal OrigHome { get { return _origHome; } set { _origHome = value; OnPropertyChanged(nameof(OrigHome)); } }
+        public decimal OrigHome { get => _origHome; set => Set(ref _origHome, value); }
         private decimal _discAvailF;
-        public decimal DiscAvailF { get { return _discAvailF; } set { _discAvailF = value; OnPropertyChanged(nameof(DiscAvailF)); } }
+        public decimal DiscAvailF { get => _discAvailF; set => Set(ref _discAvailF, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private decimal _vATF;
-        public decimal VATF { get { return _vATF; } set { _vATF = value; OnPropertyChanged(nameof(VATF)); } }
+        public decimal VATF { get => _vATF; set => Set(ref _vATF, value); }
         private string _jEDocID;
-        public string JEDocID { get { return _jEDocID; } set { _jEDocID = value; OnPropertyChanged(nameof(JEDocID)); } }
+        public string JEDocID { get => _jEDocID; set => Set(ref _jEDocID, value); }
         private DateTime _discExpires;
-        public DateTime DiscExpires { get { return _discExpires; } set { _discExpires = value; OnPropertyChanged(nameof(DiscExpires)); } }
+        public DateTime DiscExpires { get => _discExpires; set => Set(ref _discExpires, value); }
         private Guid _gUID;
-        public Guid GUID { get { return _gUID; } set { _gUID = value; OnPropertyChanged(nameof(GUID)); } }
+        public Guid GUID { get => _gUID; set => Set(ref _gUID, value); }
         private decimal _discAvailHome;
-        public decimal DiscAvailHome { get { return _discAvailHome; } set { _discAvailHome = value; OnPropertyChanged(nameof(DiscAvailHome)); } }
+        public decimal DiscAvailHome { get => _discAvailHome; set => Set(ref _discAvailHome, value); }
         private decimal _amount2;
-        public decimal Amount2 { get { return _amount2; } set { _amount2 = value; OnPropertyChanged(nameof(Amount2)); } }
+        public decimal Amount2 { get => _amount2; set => Set(ref _amount2, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _amountF2;
-        public decimal AmountF2 { get { return _amountF2; } set { _amountF2 = value; OnPropertyChanged(nameof(AmountF2)); } }
+        public decimal AmountF2 { get => _amountF2; set => Set(ref _amountF2, value); }
     }
 
     public partial class ReceiptsDetailsEntity : BaseEntity
@@ -1070,86 +1070,86 @@ namespace Palladium.Entities
     public partial class ReceiptsPickerEntity : BaseEntity
     {
         private string _displayAmountCurrency;
-        public string DisplayAmountCurrency { get { return _displayAmountCurrency; } set { _displayAmountCurrency = value; OnPropertyChanged(nameof(DisplayAmountCurrency)); } }
+        public string DisplayAmountCurrency { get => _displayAmountCurrency; set => Set(ref _displayAmountCurrency, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _customerDesc;
-        public string CustomerDesc { get { return _customerDesc; } set { _customerDesc = value; OnPropertyChanged(nameof(CustomerDesc)); } }
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
         private string _source;
-        public string Source { get { return _source; } set { _source = value; OnPropertyChanged(nameof(Source)); } }
+        public string Source { get => _source; set => Set(ref _source, value); }
         private bool _journal;
-        public bool Journal { get { return _journal; } set { _journal = value; OnPropertyChanged(nameof(Journal)); } }
+        public bool Journal { get => _journal; set => Set(ref _journal, value); }
         private int _payId;
-        public int PayId { get { return _payId; } set { _payId = value; OnPropertyChanged(nameof(PayId)); } }
+        public int PayId { get => _payId; set => Set(ref _payId, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
     }
 
     public partial class RepackReasonEntity : BaseEntity
     {
         private string _repackagingReasonCode;
-        public string RepackagingReasonCode { get { return _repackagingReasonCode; } set { _repackagingReasonCode = value; OnPropertyChanged(nameof(RepackagingReasonCode)); } }
+        public string RepackagingReasonCode { get => _repackagingReasonCode; set => Set(ref _repackagingReasonCode, value); }
         private string _repackagingReasonDesc;
-        public string RepackagingReasonDesc { get { return _repackagingReasonDesc; } set { _repackagingReasonDesc = value; OnPropertyChanged(nameof(RepackagingReasonDesc)); } }
+        public string RepackagingReasonDesc { get => _repackagingReasonDesc; set => Set(ref _repackagingReasonDesc, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class RequisitionHelperEntity : BaseEntity
     {
         private ObservableCollection<WorkshopWIPCompDTEntity> _inventoryRequisitionEntities;
-        public ObservableCollection<WorkshopWIPCompDTEntity> InventoryRequisitionEntities { get { return _inventoryRequisitionEntities; } set { _inventoryRequisitionEntities = value; OnPropertyChanged(nameof(InventoryRequisitionEntities)); } }
+        public ObservableCollection<WorkshopWIPCompDTEntity> InventoryRequisitionEntities { get => _inventoryRequisitionEntities; set => Set(ref _inventoryRequisitionEntities, value); }
         private string _selectedProcessJobNumber;
-        public string SelectedProcessJobNumber { get { return _selectedProcessJobNumber; } set { _selectedProcessJobNumber = value; OnPropertyChanged(nameof(SelectedProcessJobNumber)); } }
+        public string SelectedProcessJobNumber { get => _selectedProcessJobNumber; set => Set(ref _selectedProcessJobNumber, value); }
         private ObservableCollection<InvExtBinEntity> _listInvBinExtRowid;
-        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get { return _listInvBinExtRowid; } set { _listInvBinExtRowid = value; OnPropertyChanged(nameof(ListInvBinExtRowid)); } }
+        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private DateTime _documentDate;
-        public DateTime DocumentDate { get { return _documentDate; } set { _documentDate = value; OnPropertyChanged(nameof(DocumentDate)); } }
+        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
         private long _journalID;
-        public long JournalID { get { return _journalID; } set { _journalID = value; OnPropertyChanged(nameof(JournalID)); } }
+        public long JournalID { get => _journalID; set => Set(ref _journalID, value); }
         private string _technicianName;
-        public string TechnicianName { get { return _technicianName; } set { _technicianName = value; OnPropertyChanged(nameof(TechnicianName)); } }
+        public string TechnicianName { get => _technicianName; set => Set(ref _technicianName, value); }
         private string _ownerCode;
-        public string OwnerCode { get { return _ownerCode; } set { _ownerCode = value; OnPropertyChanged(nameof(OwnerCode)); } }
+        public string OwnerCode { get => _ownerCode; set => Set(ref _ownerCode, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private string _currentUser;
-        public string CurrentUser { get { return _currentUser; } set { _currentUser = value; OnPropertyChanged(nameof(CurrentUser)); } }
+        public string CurrentUser { get => _currentUser; set => Set(ref _currentUser, value); }
         private bool _pL_NonIntegratedStock;
-        public bool PL_NonIntegratedStock { get { return _pL_NonIntegratedStock; } set { _pL_NonIntegratedStock = value; OnPropertyChanged(nameof(PL_NonIntegratedStock)); } }
+        public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _linkedAccountWorkInProgress;
-        public string LinkedAccountWorkInProgress { get { return _linkedAccountWorkInProgress; } set { _linkedAccountWorkInProgress = value; OnPropertyChanged(nameof(LinkedAccountWorkInProgress)); } }
+        public string LinkedAccountWorkInProgress { get => _linkedAccountWorkInProgress; set => Set(ref _linkedAccountWorkInProgress, value); }
         private string _gLHelper;
-        public string GLHelper { get { return _gLHelper; } set { _gLHelper = value; OnPropertyChanged(nameof(GLHelper)); } }
+        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
     }
 
     public partial class RequisitionReasonEntity : BaseEntity
     {
         private string _requisitionReasonCode;
-        public string RequisitionReasonCode { get { return _requisitionReasonCode; } set { _requisitionReasonCode = value; OnPropertyChanged(nameof(RequisitionReasonCode)); } }
+        public string RequisitionReasonCode { get => _requisitionReasonCode; set => Set(ref _requisitionReasonCode, value); }
         private string _requisitionReasonDesc;
-        public string RequisitionReasonDesc { get { return _requisitionReasonDesc; } set { _requisitionReasonDesc = value; OnPropertyChanged(nameof(RequisitionReasonDesc)); } }
+        public string RequisitionReasonDesc { get => _requisitionReasonDesc; set => Set(ref _requisitionReasonDesc, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class RowAllowEventArgs : BaseEntity
     {
         private int _rowHandle;
-        public int RowHandle { get { return _rowHandle; } set { _rowHandle = value; OnPropertyChanged(nameof(RowHandle)); } }
+        public int RowHandle { get => _rowHandle; set => Set(ref _rowHandle, value); }
     }
 }

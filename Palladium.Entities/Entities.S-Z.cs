@@ -30,105 +30,105 @@ namespace Palladium.Entities
     public partial class SMSControlEntity : BaseEntity
     {
         private string _sMSPwd;
-        public string SMSPwd { get { return _sMSPwd; } set { _sMSPwd = value; OnPropertyChanged(nameof(SMSPwd)); } }
+        public string SMSPwd { get => _sMSPwd; set => Set(ref _sMSPwd, value); }
         private string _provider;
-        public string Provider { get { return _provider; } set { _provider = value; OnPropertyChanged(nameof(Provider)); } }
+        public string Provider { get => _provider; set => Set(ref _provider, value); }
         private string _sMSUser;
-        public string SMSUser { get { return _sMSUser; } set { _sMSUser = value; OnPropertyChanged(nameof(SMSUser)); } }
+        public string SMSUser { get => _sMSUser; set => Set(ref _sMSUser, value); }
         private string _sender;
-        public string Sender { get { return _sender; } set { _sender = value; OnPropertyChanged(nameof(Sender)); } }
+        public string Sender { get => _sender; set => Set(ref _sender, value); }
         private bool _isProviderPalNewChecked;
-        public bool IsProviderPalNewChecked { get { return _isProviderPalNewChecked; } set { _isProviderPalNewChecked = value; OnPropertyChanged(nameof(IsProviderPalNewChecked)); } }
+        public bool IsProviderPalNewChecked { get => _isProviderPalNewChecked; set => Set(ref _isProviderPalNewChecked, value); }
         private bool _isProviderNoneChecked;
-        public bool IsProviderNoneChecked { get { return _isProviderNoneChecked; } set { _isProviderNoneChecked = value; OnPropertyChanged(nameof(IsProviderNoneChecked)); } }
+        public bool IsProviderNoneChecked { get => _isProviderNoneChecked; set => Set(ref _isProviderNoneChecked, value); }
         private bool _isProviderPalOldChecked;
-        public bool IsProviderPalOldChecked { get { return _isProviderPalOldChecked; } set { _isProviderPalOldChecked = value; OnPropertyChanged(nameof(IsProviderPalOldChecked)); } }
+        public bool IsProviderPalOldChecked { get => _isProviderPalOldChecked; set => Set(ref _isProviderPalOldChecked, value); }
         private bool _inverseDisableSMS;
-        public bool InverseDisableSMS { get { return _inverseDisableSMS; } set { _inverseDisableSMS = value; OnPropertyChanged(nameof(InverseDisableSMS)); } }
+        public bool InverseDisableSMS { get => _inverseDisableSMS; set => Set(ref _inverseDisableSMS, value); }
         private bool _disableSMS;
-        public bool DisableSMS { get { return _disableSMS; } set { _disableSMS = value; OnPropertyChanged(nameof(DisableSMS)); } }
+        public bool DisableSMS { get => _disableSMS; set => Set(ref _disableSMS, value); }
         private string _countryTelCode;
-        public string CountryTelCode { get { return _countryTelCode; } set { _countryTelCode = value; OnPropertyChanged(nameof(CountryTelCode)); } }
+        public string CountryTelCode { get => _countryTelCode; set => Set(ref _countryTelCode, value); }
         private int _receiveID;
-        public int ReceiveID { get { return _receiveID; } set { _receiveID = value; OnPropertyChanged(nameof(ReceiveID)); } }
+        public int ReceiveID { get => _receiveID; set => Set(ref _receiveID, value); }
     }
 
     public partial class SMSDebtCollectionDisplayEntity : BaseEntity
     {
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private int _current;
-        public int Current { get { return _current; } set { _current = value; OnPropertyChanged(nameof(Current)); } }
+        public int Current { get => _current; set => Set(ref _current, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
     }
 
     public partial class SMSMessagesEntity : BaseEntity
     {
         private string _cellNumber;
-        public string CellNumber { get { return _cellNumber; } set { _cellNumber = value; OnPropertyChanged(nameof(CellNumber)); } }
+        public string CellNumber { get => _cellNumber; set => Set(ref _cellNumber, value); }
         private string _message;
-        public string Message { get { return _message; } set { _message = value; OnPropertyChanged(nameof(Message)); } }
+        public string Message { get => _message; set => Set(ref _message, value); }
         private bool _isReply;
-        public bool IsReply { get { return _isReply; } set { _isReply = value; OnPropertyChanged(nameof(IsReply)); } }
+        public bool IsReply { get => _isReply; set => Set(ref _isReply, value); }
         private string _serverID;
-        public string ServerID { get { return _serverID; } set { _serverID = value; OnPropertyChanged(nameof(ServerID)); } }
+        public string ServerID { get => _serverID; set => Set(ref _serverID, value); }
         private bool _isProcessed;
-        public bool IsProcessed { get { return _isProcessed; } set { _isProcessed = value; OnPropertyChanged(nameof(IsProcessed)); } }
+        public bool IsProcessed { get => _isProcessed; set => Set(ref _isProcessed, value); }
         private DateTime _enteredDate;
-        public DateTime EnteredDate { get { return _enteredDate; } set { _enteredDate = value; OnPropertyChanged(nameof(EnteredDate)); } }
+        public DateTime EnteredDate { get => _enteredDate; set => Set(ref _enteredDate, value); }
         private bool _isSent;
-        public bool IsSent { get { return _isSent; } set { _isSent = value; OnPropertyChanged(nameof(IsSent)); } }
+        public bool IsSent { get => _isSent; set => Set(ref _isSent, value); }
         private string _sentBy;
-        public string SentBy { get { return _sentBy; } set { _sentBy = value; OnPropertyChanged(nameof(SentBy)); } }
+        public string SentBy { get => _sentBy; set => Set(ref _sentBy, value); }
         private DateTime _sentDate;
-        public DateTime SentDate { get { return _sentDate; } set { _sentDate = value; OnPropertyChanged(nameof(SentDate)); } }
+        public DateTime SentDate { get => _sentDate; set => Set(ref _sentDate, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _serverResponse;
-        public string ServerResponse { get { return _serverResponse; } set { _serverResponse = value; OnPropertyChanged(nameof(ServerResponse)); } }
+        public string ServerResponse { get => _serverResponse; set => Set(ref _serverResponse, value); }
     }
 
     public partial class SMSNumberLookupEntity : BaseEntity
     {
         private string _cellNumber;
-        public string CellNumber { get { return _cellNumber; } set { _cellNumber = value; OnPropertyChanged(nameof(CellNumber)); } }
+        public string CellNumber { get => _cellNumber; set => Set(ref _cellNumber, value); }
     }
 
     public partial class SMSOutlookEntity : BaseEntity
     {
         private string _cellNumber;
-        public string CellNumber { get { return _cellNumber; } set { _cellNumber = value; OnPropertyChanged(nameof(CellNumber)); } }
+        public string CellNumber { get => _cellNumber; set => Set(ref _cellNumber, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _company;
-        public string Company { get { return _company; } set { _company = value; OnPropertyChanged(nameof(Company)); } }
+        public string Company { get => _company; set => Set(ref _company, value); }
     }
 
     public partial class SMSRemindersEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private DateTime _nextSend;
-        public DateTime NextSend { get { return _nextSend; } set { _nextSend = value; OnPropertyChanged(nameof(NextSend)); } }
+        public DateTime NextSend { get => _nextSend; set => Set(ref _nextSend, value); }
         private int _freq;
-        public int Freq { get { return _freq; } set { _freq = value; OnPropertyChanged(nameof(Freq)); } }
+        public int Freq { get => _freq; set => Set(ref _freq, value); }
         private string _message;
-        public string Message { get { return _message; } set { _message = value; OnPropertyChanged(nameof(Message)); } }
+        public string Message { get => _message; set => Set(ref _message, value); }
     }
 
     public partial class SMSSearchNumberEntity : BaseEntity
@@ -142,1489 +142,1487 @@ namespace Palladium.Entities
     public partial class SPCommissionReport : BaseEntity
     {
         private string _salesPersonNameList;
-        public string SalesPersonNameList { get { return _salesPersonNameList; } set { _salesPersonNameList = value; OnPropertyChanged(nameof(SalesPersonNameList)); } }
+        public string SalesPersonNameList { get => _salesPersonNameList; set => Set(ref _salesPersonNameList, value); }
         private bool _isOptSummary;
-        public bool IsOptSummary { get { return _isOptSummary; } set { _isOptSummary = value; OnPropertyChanged(nameof(IsOptSummary)); } }
+        public bool IsOptSummary { get => _isOptSummary; set => Set(ref _isOptSummary, value); }
         private bool _isOptDetailChecked;
-        public bool IsOptDetailChecked { get { return _isOptDetailChecked; } set { _isOptDetailChecked = value; OnPropertyChanged(nameof(IsOptDetailChecked)); } }
+        public bool IsOptDetailChecked { get => _isOptDetailChecked; set => Set(ref _isOptDetailChecked, value); }
         private bool _isSPLineLevel;
-        public bool IsSPLineLevel { get { return _isSPLineLevel; } set { _isSPLineLevel = value; OnPropertyChanged(nameof(IsSPLineLevel)); } }
+        public bool IsSPLineLevel { get => _isSPLineLevel; set => Set(ref _isSPLineLevel, value); }
         private DateTime _sQStart;
-        public DateTime SQStart { get { return _sQStart; } set { _sQStart = value; OnPropertyChanged(nameof(SQStart)); } }
+        public DateTime SQStart { get => _sQStart; set => Set(ref _sQStart, value); }
         private DateTime _sQEnd;
-        public DateTime SQEnd { get { return _sQEnd; } set { _sQEnd = value; OnPropertyChanged(nameof(SQEnd)); } }
+        public DateTime SQEnd { get => _sQEnd; set => Set(ref _sQEnd, value); }
         private string _salesPersonName;
-        public string SalesPersonName { get { return _salesPersonName; } set { _salesPersonName = value; OnPropertyChanged(nameof(SalesPersonName)); } }
+        public string SalesPersonName { get => _salesPersonName; set => Set(ref _salesPersonName, value); }
         private decimal _revenue;
-        public decimal Revenue { get { return _revenue; } set { _revenue = value; OnPropertyChanged(nameof(Revenue)); } }
+        public decimal Revenue { get => _revenue; set => Set(ref _revenue, value); }
         private string _grossGP;
-        public string GrossGP { get { return _grossGP; } set { _grossGP = value; OnPropertyChanged(nameof(GrossGP)); } }
+        public string GrossGP { get => _grossGP; set => Set(ref _grossGP, value); }
         private decimal _margin;
-        public decimal Margin { get { return _margin; } set { _margin = value; OnPropertyChanged(nameof(Margin)); } }
+        public decimal Margin { get => _margin; set => Set(ref _margin, value); }
         private string _commissionable;
-        public string Commissionable { get { return _commissionable; } set { _commissionable = value; OnPropertyChanged(nameof(Commissionable)); } }
+        public string Commissionable { get => _commissionable; set => Set(ref _commissionable, value); }
         private decimal _commission;
-        public decimal Commission { get { return _commission; } set { _commission = value; OnPropertyChanged(nameof(Commission)); } }
+        public decimal Commission { get => _commission; set => Set(ref _commission, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _paidDate;
-        public DateTime PaidDate { get { return _paidDate; } set { _paidDate = value; OnPropertyChanged(nameof(PaidDate)); } }
+        public DateTime PaidDate { get => _paidDate; set => Set(ref _paidDate, value); }
         private string _invDocID;
-        public string InvDocID { get { return _invDocID; } set { _invDocID = value; OnPropertyChanged(nameof(InvDocID)); } }
+        public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
     }
 
     public partial class SalesCycleRunEntity : BaseEntity
     {
         private string _delMethodOutput;
-        public string DelMethodOutput { get { return _delMethodOutput; } set { _delMethodOutput = value; OnPropertyChanged(nameof(DelMethodOutput)); } }
+        public string DelMethodOutput { get => _delMethodOutput; set => Set(ref _delMethodOutput, value); }
         private string _invoiceAmount;
-        public string InvoiceAmount { get { return _invoiceAmount; } set { _invoiceAmount = value; OnPropertyChanged(nameof(InvoiceAmount)); } }
+        public string InvoiceAmount { get => _invoiceAmount; set => Set(ref _invoiceAmount, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private int _imageIndex;
-        public int ImageIndex { get { return _imageIndex; } set { _imageIndex = value; OnPropertyChanged(nameof(ImageIndex)); } }
+        public int ImageIndex { get => _imageIndex; set => Set(ref _imageIndex, value); }
         private int _delMethod;
-        public int DelMethod { get { return _delMethod; } set { _delMethod = value; OnPropertyChanged(nameof(DelMethod)); } }
+        public int DelMethod { get => _delMethod; set => Set(ref _delMethod, value); }
         private string _cycName;
-        public string CycName { get { return _cycName; } set { _cycName = value; OnPropertyChanged(nameof(CycName)); } }
+        public string CycName { get => _cycName; set => Set(ref _cycName, value); }
     }
 
     public partial class SalesCyclesEntity : BaseEntity
     {
         private string _cycName;
-        public string CycName { get { return _cycName; } set { _cycName = value; OnPropertyChanged(nameof(CycName)); } }
+        public string CycName { get => _cycName; set => Set(ref _cycName, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private DateTime _lastProcDate;
-        public DateTime LastProcDate { get { return _lastProcDate; } set { _lastProcDate = value; OnPropertyChanged(nameof(LastProcDate)); } }
+        public DateTime LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
     }
 
     public partial class SalesDocInfoEntity : BaseEntity
     {
         private long? _overdue;
-        public long? Overdue { get { return _overdue; } set { _overdue = value; OnPropertyChanged(nameof(Overdue)); } }
+        public long? Overdue { get => _overdue; set => Set(ref _overdue, value); }
         private string _document;
-        public string Document { get { return _document; } set { _document = value; OnPropertyChanged(nameof(Document)); } }
+        public string Document { get => _document; set => Set(ref _document, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private long? _amountDue;
-        public long? AmountDue { get { return _amountDue; } set { _amountDue = value; OnPropertyChanged(nameof(AmountDue)); } }
+        public long? AmountDue { get => _amountDue; set => Set(ref _amountDue, value); }
         private long? _currentDue;
-        public long? CurrentDue { get { return _currentDue; } set { _currentDue = value; OnPropertyChanged(nameof(CurrentDue)); } }
+        public long? CurrentDue { get => _currentDue; set => Set(ref _currentDue, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private DateTime _documentDate;
-        public DateTime DocumentDate { get { return _documentDate; } set { _documentDate = value; OnPropertyChanged(nameof(DocumentDate)); } }
+        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
         private DateTime _requiredDate;
-        public DateTime RequiredDate { get { return _requiredDate; } set { _requiredDate = value; OnPropertyChanged(nameof(RequiredDate)); } }
+        public DateTime RequiredDate { get => _requiredDate; set => Set(ref _requiredDate, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private bool _isSummary;
-        public bool IsSummary { get { return _isSummary; } set { _isSummary = value; OnPropertyChanged(nameof(IsSummary)); } }
+        public bool IsSummary { get => _isSummary; set => Set(ref _isSummary, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
     }
 
     public partial class SalesDocPartialEntity : BaseEntity
     {
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _customerDesc;
-        public string CustomerDesc { get { return _customerDesc; } set { _customerDesc = value; OnPropertyChanged(nameof(CustomerDesc)); } }
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _department;
-        public string Department { get { return _department; } set { _department = value; OnPropertyChanged(nameof(Department)); } }
+        public string Department { get => _department; set => Set(ref _department, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private decimal _deliveryCost;
-        public decimal DeliveryCost { get { return _deliveryCost; } set { _deliveryCost = value; OnPropertyChanged(nameof(DeliveryCost)); } }
+        public decimal DeliveryCost { get => _deliveryCost; set => Set(ref _deliveryCost, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private string _delMethodCode;
-        public string DelMethodCode { get { return _delMethodCode; } set { _delMethodCode = value; OnPropertyChanged(nameof(DelMethodCode)); } }
+        public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
     }
 
     public partial class SalesEntity : BaseEntity
     {
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private decimal _stockQty;
-        public decimal StockQty { get { return _stockQty; } set { _stockQty = value; OnPropertyChanged(nameof(StockQty)); } }
+        public decimal StockQty { get => _stockQty; set => Set(ref _stockQty, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _price;
-        public decimal Price { get { return _price; } set { _price = value; OnPropertyChanged(nameof(Price)); } }
+        public decimal Price { get => _price; set => Set(ref _price, value); }
         private decimal _discountPercentage;
-        public decimal DiscountPercentage { get { return _discountPercentage; } set { _discountPercentage = value; OnPropertyChanged(nameof(DiscountPercentage)); } }
+        public decimal DiscountPercentage { get => _discountPercentage; set => Set(ref _discountPercentage, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private object _taxObject;
-        public object TaxObject { get { return _taxObject; } set { _taxObject = value; OnPropertyChanged(nameof(TaxObject)); } }
+        public object TaxObject { get => _taxObject; set => Set(ref _taxObject, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _tax;
-        public decimal Tax { get { return _tax; } set { _tax = value; OnPropertyChanged(nameof(Tax)); } }
+        public decimal Tax { get => _tax; set => Set(ref _tax, value); }
         private decimal _cost;
-        public decimal Cost { get { return _cost; } set { _cost = value; OnPropertyChanged(nameof(Cost)); } }
+        public decimal Cost { get => _cost; set => Set(ref _cost, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private decimal _origDiscountPercent;
-        public decimal OrigDiscountPercent { get { return _origDiscountPercent; } set { _origDiscountPercent = value; OnPropertyChanged(nameof(OrigDiscountPercent)); } }
+        public decimal OrigDiscountPercent { get => _origDiscountPercent; set => Set(ref _origDiscountPercent, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private bool _isInventorySerial;
-        public bool IsInventorySerial { get { return _isInventorySerial; } set { _isInventorySerial = value; OnPropertyChanged(nameof(IsInventorySerial)); } }
+        public bool IsInventorySerial { get => _isInventorySerial; set => Set(ref _isInventorySerial, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private decimal _discount;
-        public decimal Discount { get { return _discount; } set { _discount = value; OnPropertyChanged(nameof(Discount)); } }
+        public decimal Discount { get => _discount; set => Set(ref _discount, value); }
         private List<SerialNumberEntity> _userData;
-        public List<SerialNumberEntity> UserData { get { return _userData; } set { _userData = value; OnPropertyChanged(nameof(UserData)); } }
+        public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private decimal _marginPercentage;
-        public decimal MarginPercentage { get { return _marginPercentage; } set { _marginPercentage = value; OnPropertyChanged(nameof(MarginPercentage)); } }
+        public decimal MarginPercentage { get => _marginPercentage; set => Set(ref _marginPercentage, value); }
         private string _serialOrLot;
-        public string SerialOrLot { get { return _serialOrLot; } set { _serialOrLot = value; OnPropertyChanged(nameof(SerialOrLot)); } }
+        public string SerialOrLot { get => _serialOrLot; set => Set(ref _serialOrLot, value); }
         private decimal _jobQty;
-        public decimal JobQty { get { return _jobQty; } set { _jobQty = value; OnPropertyChanged(nameof(JobQty)); } }
+        public decimal JobQty { get => _jobQty; set => Set(ref _jobQty, value); }
         private decimal _invoicedQty;
-        public decimal InvoicedQty { get { return _invoicedQty; } set { _invoicedQty = value; OnPropertyChanged(nameof(InvoicedQty)); } }
+        public decimal InvoicedQty { get => _invoicedQty; set => Set(ref _invoicedQty, value); }
         private bool _isDiscountTAX;
-        public bool IsDiscountTAX { get { return _isDiscountTAX; } set { _isDiscountTAX = value; OnPropertyChanged(nameof(IsDiscountTAX)); } }
+        public bool IsDiscountTAX { get => _isDiscountTAX; set => Set(ref _isDiscountTAX, value); }
         private decimal _sellFromStock;
-        public decimal SellFromStock { get { return _sellFromStock; } set { _sellFromStock = value; OnPropertyChanged(nameof(SellFromStock)); } }
+        public decimal SellFromStock { get => _sellFromStock; set => Set(ref _sellFromStock, value); }
         private string _salesPerson;
-        public string SalesPerson { get { return _salesPerson; } set { _salesPerson = value; OnPropertyChanged(nameof(SalesPerson)); } }
+        public string SalesPerson { get => _salesPerson; set => Set(ref _salesPerson, value); }
         private decimal _origPrice;
-        public decimal OrigPrice { get { return _origPrice; } set { _origPrice = value; OnPropertyChanged(nameof(OrigPrice)); } }
+        public decimal OrigPrice { get => _origPrice; set => Set(ref _origPrice, value); }
         private decimal _usedQty;
-        public decimal UsedQty { get { return _usedQty; } set { _usedQty = value; OnPropertyChanged(nameof(UsedQty)); } }
+        public decimal UsedQty { get => _usedQty; set => Set(ref _usedQty, value); }
         private string _stockUnit;
-        public string StockUnit { get { return _stockUnit; } set { _stockUnit = value; OnPropertyChanged(nameof(StockUnit)); } }
+        public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private int _rowId;
-        public int RowId { get { return _rowId; } set { _rowId = value; OnPropertyChanged(nameof(RowId)); } }
+        public int RowId { get => _rowId; set => Set(ref _rowId, value); }
         private bool _isSerialDimension;
-        public bool IsSerialDimension { get { return _isSerialDimension; } set { _isSerialDimension = value; OnPropertyChanged(nameof(IsSerialDimension)); } }
+        public bool IsSerialDimension { get => _isSerialDimension; set => Set(ref _isSerialDimension, value); }
         private Guid _transactionFieldGUID;
-        public Guid TransactionFieldGUID { get { return _transactionFieldGUID; } set { _transactionFieldGUID = value; OnPropertyChanged(nameof(TransactionFieldGUID)); } }
+        public Guid TransactionFieldGUID { get => _transactionFieldGUID; set => Set(ref _transactionFieldGUID, value); }
         private string _binLocation;
-        public string BinLocation { get { return _binLocation; } set { _binLocation = value; OnPropertyChanged(nameof(BinLocation)); } }
+        public string BinLocation { get => _binLocation; set => Set(ref _binLocation, value); }
         private decimal _itemWeight;
-        public decimal ItemWeight { get { return _itemWeight; } set { _itemWeight = value; OnPropertyChanged(nameof(ItemWeight)); } }
+        public decimal ItemWeight { get => _itemWeight; set => Set(ref _itemWeight, value); }
         private decimal _volumetricWeight;
-        public decimal VolumetricWeight { get { return _volumetricWeight; } set { _volumetricWeight = value; OnPropertyChanged(nameof(VolumetricWeight)); } }
+        public decimal VolumetricWeight { get => _volumetricWeight; set => Set(ref _volumetricWeight, value); }
         private string _binCode;
-        public string BinCode { get { return _binCode; } set { _binCode = value; OnPropertyChanged(nameof(BinCode)); } }
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
         private string _previousSalesperson;
-        public string PreviousSalesperson { get { return _previousSalesperson; } set { _previousSalesperson = value; OnPropertyChanged(nameof(PreviousSalesperson)); } }
+        public string PreviousSalesperson { get => _previousSalesperson; set => Set(ref _previousSalesperson, value); }
         private bool _isCostDel;
-        public bool IsCostDel { get { return _isCostDel; } set { _isCostDel = value; OnPropertyChanged(nameof(IsCostDel)); } }
+        public bool IsCostDel { get => _isCostDel; set => Set(ref _isCostDel, value); }
         private string _unitOfMeasureWeight;
-        public string UnitOfMeasureWeight { get { return _unitOfMeasureWeight; } set { _unitOfMeasureWeight = value; OnPropertyChanged(nameof(UnitOfMeasureWeight)); } }
+        public string UnitOfMeasureWeight { get => _unitOfMeasureWeight; set => Set(ref _unitOfMeasureWeight, value); }
         private bool _isMarginOverride;
-        public bool IsMarginOverride { get { return _isMarginOverride; } set { _isMarginOverride = value; OnPropertyChanged(nameof(IsMarginOverride)); } }
+        public bool IsMarginOverride { get => _isMarginOverride; set => Set(ref _isMarginOverride, value); }
         private string _extended;
-        public string Extended { get { return _extended; } set { _extended = value; OnPropertyChanged(nameof(Extended)); } }
+        public string Extended { get => _extended; set => Set(ref _extended, value); }
         private decimal _openQty;
-        public decimal OpenQty { get { return _openQty; } set { _openQty = value; OnPropertyChanged(nameof(OpenQty)); } }
+        public decimal OpenQty { get => _openQty; set => Set(ref _openQty, value); }
         private Guid _containerItemGUID;
-        public Guid ContainerItemGUID { get { return _containerItemGUID; } set { _containerItemGUID = value; OnPropertyChanged(nameof(ContainerItemGUID)); } }
+        public Guid ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
         private string _dimensionProfile;
-        public string DimensionProfile { get { return _dimensionProfile; } set { _dimensionProfile = value; OnPropertyChanged(nameof(DimensionProfile)); } }
+        public string DimensionProfile { get => _dimensionProfile; set => Set(ref _dimensionProfile, value); }
         private decimal _sOQtyRemain;
-        public decimal SOQtyRemain { get { return _sOQtyRemain; } set { _sOQtyRemain = value; OnPropertyChanged(nameof(SOQtyRemain)); } }
+        public decimal SOQtyRemain { get => _sOQtyRemain; set => Set(ref _sOQtyRemain, value); }
         private decimal _sOQty;
-        public decimal SOQty { get { return _sOQty; } set { _sOQty = value; OnPropertyChanged(nameof(SOQty)); } }
+        public decimal SOQty { get => _sOQty; set => Set(ref _sOQty, value); }
         private decimal _origSOQtyStock;
-        public decimal OrigSOQtyStock { get { return _origSOQtyStock; } set { _origSOQtyStock = value; OnPropertyChanged(nameof(OrigSOQtyStock)); } }
+        public decimal OrigSOQtyStock { get => _origSOQtyStock; set => Set(ref _origSOQtyStock, value); }
         private decimal _oldQty;
-        public decimal OldQty { get { return _oldQty; } set { _oldQty = value; OnPropertyChanged(nameof(OldQty)); } }
+        public decimal OldQty { get => _oldQty; set => Set(ref _oldQty, value); }
         private string _line1;
-        public string Line1 { get { return _line1; } set { _line1 = value; OnPropertyChanged(nameof(Line1)); } }
+        public string Line1 { get => _line1; set => Set(ref _line1, value); }
         private string _line2;
-        public string Line2 { get { return _line2; } set { _line2 = value; OnPropertyChanged(nameof(Line2)); } }
+        public string Line2 { get => _line2; set => Set(ref _line2, value); }
         private string _line3;
-        public string Line3 { get { return _line3; } set { _line3 = value; OnPropertyChanged(nameof(Line3)); } }
+        public string Line3 { get => _line3; set => Set(ref _line3, value); }
         private string _line4;
-        public string Line4 { get { return _line4; } set { _line4 = value; OnPropertyChanged(nameof(Line4)); } }
+        public string Line4 { get => _line4; set => Set(ref _line4, value); }
         private string _line5;
-        public string Line5 { get { return _line5; } set { _line5 = value; OnPropertyChanged(nameof(Line5)); } }
+        public string Line5 { get => _line5; set => Set(ref _line5, value); }
         private string _line6;
-        public string Line6 { get { return _line6; } set { _line6 = value; OnPropertyChanged(nameof(Line6)); } }
+        public string Line6 { get => _line6; set => Set(ref _line6, value); }
         private string _line7;
-        public string Line7 { get { return _line7; } set { _line7 = value; OnPropertyChanged(nameof(Line7)); } }
+        public string Line7 { get => _line7; set => Set(ref _line7, value); }
         private string _line8;
-        public string Line8 { get { return _line8; } set { _line8 = value; OnPropertyChanged(nameof(Line8)); } }
+        public string Line8 { get => _line8; set => Set(ref _line8, value); }
         private string _line9;
-        public string Line9 { get { return _line9; } set { _line9 = value; OnPropertyChanged(nameof(Line9)); } }
+        public string Line9 { get => _line9; set => Set(ref _line9, value); }
         private string _line10;
-        public string Line10 { get { return _line10; } set { _line10 = value; OnPropertyChanged(nameof(Line10)); } }
+        public string Line10 { get => _line10; set => Set(ref _line10, value); }
         private string _line11;
-        public string Line11 { get { return _line11; } set { _line11 = value; OnPropertyChanged(nameof(Line11)); } }
+        public string Line11 { get => _line11; set => Set(ref _line11, value); }
         private string _line12;
-        public string Line12 { get { return _line12; } set { _line12 = value; OnPropertyChanged(nameof(Line12)); } }
+        public string Line12 { get => _line12; set => Set(ref _line12, value); }
         private int _imageCount;
-        public int ImageCount { get { return _imageCount; } set { _imageCount = value; OnPropertyChanged(nameof(ImageCount)); } }
+        public int ImageCount { get => _imageCount; set => Set(ref _imageCount, value); }
         private decimal _sellQty;
-        public decimal SellQty { get { return _sellQty; } set { _sellQty = value; OnPropertyChanged(nameof(SellQty)); } }
+        public decimal SellQty { get => _sellQty; set => Set(ref _sellQty, value); }
         private string _inv1;
-        public string Inv1 { get { return _inv1; } set { _inv1 = value; OnPropertyChanged(nameof(Inv1)); } }
+        public string Inv1 { get => _inv1; set => Set(ref _inv1, value); }
         private string _inv2;
-        public string Inv2 { get { return _inv2; } set { _inv2 = value; OnPropertyChanged(nameof(Inv2)); } }
+        public string Inv2 { get => _inv2; set => Set(ref _inv2, value); }
         private string _inv3;
-        public string Inv3 { get { return _inv3; } set { _inv3 = value; OnPropertyChanged(nameof(Inv3)); } }
+        public string Inv3 { get => _inv3; set => Set(ref _inv3, value); }
         private string _inv4;
-        public string Inv4 { get { return _inv4; } set { _inv4 = value; OnPropertyChanged(nameof(Inv4)); } }
+        public string Inv4 { get => _inv4; set => Set(ref _inv4, value); }
         private string _inv5;
-        public string Inv5 { get { return _inv5; } set { _inv5 = value; OnPropertyChanged(nameof(Inv5)); } }
+        public string Inv5 { get => _inv5; set => Set(ref _inv5, value); }
         private string _inv6;
-        public string Inv6 { get { return _inv6; } set { _inv6 = value; OnPropertyChanged(nameof(Inv6)); } }
+        public string Inv6 { get => _inv6; set => Set(ref _inv6, value); }
         private bool _isContainerItem;
-        public bool IsContainerItem { get { return _isContainerItem; } set { _isContainerItem = value; OnPropertyChanged(nameof(IsContainerItem)); } }
+        public bool IsContainerItem { get => _isContainerItem; set => Set(ref _isContainerItem, value); }
         private bool _isUpsellItem;
-        public bool IsUpsellItem { get { return _isUpsellItem; } set { _isUpsellItem = value; OnPropertyChanged(nameof(IsUpsellItem)); } }
+        public bool IsUpsellItem { get => _isUpsellItem; set => Set(ref _isUpsellItem, value); }
         private bool _isCostPriceDefault;
-        public bool IsCostPriceDefault { get { return _isCostPriceDefault; } set { _isCostPriceDefault = value; OnPropertyChanged(nameof(IsCostPriceDefault)); } }
+        public bool IsCostPriceDefault { get => _isCostPriceDefault; set => Set(ref _isCostPriceDefault, value); }
         private string _projectName;
-        public string ProjectName { get { return _projectName; } set { _projectName = value; OnPropertyChanged(nameof(ProjectName)); } }
+        public string ProjectName { get => _projectName; set => Set(ref _projectName, value); }
         private decimal _remainOnSO;
-        public decimal RemainOnSO { get { return _remainOnSO; } set { _remainOnSO = value; OnPropertyChanged(nameof(RemainOnSO)); } }
+        public decimal RemainOnSO { get => _remainOnSO; set => Set(ref _remainOnSO, value); }
         private bool _isUpsellItemLaunched;
-        public bool IsUpsellItemLaunched { get { return _isUpsellItemLaunched; } set { _isUpsellItemLaunched = value; OnPropertyChanged(nameof(IsUpsellItemLaunched)); } }
+        public bool IsUpsellItemLaunched { get => _isUpsellItemLaunched; set => Set(ref _isUpsellItemLaunched, value); }
         private decimal _costPriceValue;
-        public decimal CostPriceValue { get { return _costPriceValue; } set { _costPriceValue = value; OnPropertyChanged(nameof(CostPriceValue)); } }
+        public decimal CostPriceValue { get => _costPriceValue; set => Set(ref _costPriceValue, value); }
         private Guid _dimensionGUID;
-        public Guid DimensionGUID { get { return _dimensionGUID; } set { _dimensionGUID = value; OnPropertyChanged(nameof(DimensionGUID)); } }
+        public Guid DimensionGUID { get => _dimensionGUID; set => Set(ref _dimensionGUID, value); }
         private int _billingMethod;
-        public int BillingMethod { get { return _billingMethod; } set { _billingMethod = value; OnPropertyChanged(nameof(BillingMethod)); } }
+        public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
         private bool _isAllowChngPrice;
-        public bool IsAllowChngPrice { get { return _isAllowChngPrice; } set { _isAllowChngPrice = value; OnPropertyChanged(nameof(IsAllowChngPrice)); } }
+        public bool IsAllowChngPrice { get => _isAllowChngPrice; set => Set(ref _isAllowChngPrice, value); }
         private bool _isCostPriceOverride;
-        public bool IsCostPriceOverride { get { return _isCostPriceOverride; } set { _isCostPriceOverride = value; OnPropertyChanged(nameof(IsCostPriceOverride)); } }
+        public bool IsCostPriceOverride { get => _isCostPriceOverride; set => Set(ref _isCostPriceOverride, value); }
         private string _oldLocation;
-        public string OldLocation { get { return _oldLocation; } set { _oldLocation = value; OnPropertyChanged(nameof(OldLocation)); } }
+        public string OldLocation { get => _oldLocation; set => Set(ref _oldLocation, value); }
         private string _typeDesc;
-        public string TypeDesc { get { return _typeDesc; } set { _typeDesc = value; OnPropertyChanged(nameof(TypeDesc)); } }
+        public string TypeDesc { get => _typeDesc; set => Set(ref _typeDesc, value); }
         private bool _isUseMTV;
-        public bool IsUseMTV { get { return _isUseMTV; } set { _isUseMTV = value; OnPropertyChanged(nameof(IsUseMTV)); } }
+        public bool IsUseMTV { get => _isUseMTV; set => Set(ref _isUseMTV, value); }
         private decimal _minTaxAmount;
-        public decimal MinTaxAmount { get { return _minTaxAmount; } set { _minTaxAmount = value; OnPropertyChanged(nameof(MinTaxAmount)); } }
+        public decimal MinTaxAmount { get => _minTaxAmount; set => Set(ref _minTaxAmount, value); }
         private decimal _qtyFromReqvisition;
-        public decimal QtyFromReqvisition { get { return _qtyFromReqvisition; } set { _qtyFromReqvisition = value; OnPropertyChanged(nameof(QtyFromReqvisition)); } }
+        public decimal QtyFromReqvisition { get => _qtyFromReqvisition; set => Set(ref _qtyFromReqvisition, value); }
         private decimal _cashPrice;
-        public decimal CashPrice { get { return _cashPrice; } set { _cashPrice = value; OnPropertyChanged(nameof(CashPrice)); } }
+        public decimal CashPrice { get => _cashPrice; set => Set(ref _cashPrice, value); }
         private string _sODocNum;
-        public string SODocNum { get { return _sODocNum; } set { _sODocNum = value; OnPropertyChanged(nameof(SODocNum)); } }
+        public string SODocNum { get => _sODocNum; set => Set(ref _sODocNum, value); }
         private bool _isSOToSI;
-        public bool IsSOToSI { get { return _isSOToSI; } set { _isSOToSI = value; OnPropertyChanged(nameof(IsSOToSI)); } }
+        public bool IsSOToSI { get => _isSOToSI; set => Set(ref _isSOToSI, value); }
         private bool _isApplyDiscountRow;
-        public bool IsApplyDiscountRow { get { return _isApplyDiscountRow; } set { _isApplyDiscountRow = value; OnPropertyChanged(nameof(IsApplyDiscountRow)); } }
+        public bool IsApplyDiscountRow { get => _isApplyDiscountRow; set => Set(ref _isApplyDiscountRow, value); }
         private bool _allowEditing;
-        public bool AllowEditing { get { return _allowEditing; } set { _allowEditing = value; OnPropertyChanged(nameof(AllowEditing)); } }
+        public bool AllowEditing { get => _allowEditing; set => Set(ref _allowEditing, value); }
         private bool _isSQToSI;
-        public bool IsSQToSI { get { return _isSQToSI; } set { _isSQToSI = value; OnPropertyChanged(nameof(IsSQToSI)); } }
+        public bool IsSQToSI { get => _isSQToSI; set => Set(ref _isSQToSI, value); }
         private string _sQDocNum;
-        public string SQDocNum { get { return _sQDocNum; } set { _sQDocNum = value; OnPropertyChanged(nameof(SQDocNum)); } }
+        public string SQDocNum { get => _sQDocNum; set => Set(ref _sQDocNum, value); }
         private bool _isVisible;
-        public bool IsVisible { get { return _isVisible; } set { _isVisible = value; OnPropertyChanged(nameof(IsVisible)); } }
+        public bool IsVisible { get => _isVisible; set => Set(ref _isVisible, value); }
         private decimal _origQtyRemain;
-        public decimal OrigQtyRemain { get { return _origQtyRemain; } set { _origQtyRemain = value; OnPropertyChanged(nameof(OrigQtyRemain)); } }
+        public decimal OrigQtyRemain { get => _origQtyRemain; set => Set(ref _origQtyRemain, value); }
         private decimal _costPriceTotal;
-        public decimal CostPriceTotal { get { return _costPriceTotal; } set { _costPriceTotal = value; OnPropertyChanged(nameof(CostPriceTotal)); } }
+        public decimal CostPriceTotal { get => _costPriceTotal; set => Set(ref _costPriceTotal, value); }
         private bool _isCancelItemOrder;
-        public bool IsCancelItemOrder { get { return _isCancelItemOrder; } set { _isCancelItemOrder = value; OnPropertyChanged(nameof(IsCancelItemOrder)); } }
+        public bool IsCancelItemOrder { get => _isCancelItemOrder; set => Set(ref _isCancelItemOrder, value); }
         private decimal _taxAmount;
-        public decimal TaxAmount { get { return _taxAmount; } set { _taxAmount = value; OnPropertyChanged(nameof(TaxAmount)); } }
+        public decimal TaxAmount { get => _taxAmount; set => Set(ref _taxAmount, value); }
         private decimal _taxableAmount;
-        public decimal TaxableAmount { get { return _taxableAmount; } set { _taxableAmount = value; OnPropertyChanged(nameof(TaxableAmount)); } }
+        public decimal TaxableAmount { get => _taxableAmount; set => Set(ref _taxableAmount, value); }
         private bool _isVisibleUsedQtyTooltip;
-        public bool IsVisibleUsedQtyTooltip { get { return _isVisibleUsedQtyTooltip; } set { _isVisibleUsedQtyTooltip = value; OnPropertyChanged(nameof(IsVisibleUsedQtyTooltip)); } }
+        public bool IsVisibleUsedQtyTooltip { get => _isVisibleUsedQtyTooltip; set => Set(ref _isVisibleUsedQtyTooltip, value); }
         private bool _isVoucherEnabled;
-        public bool IsVoucherEnabled { get { return _isVoucherEnabled; } set { _isVoucherEnabled = value; OnPropertyChanged(nameof(IsVoucherEnabled)); } }
+        public bool IsVoucherEnabled { get => _isVoucherEnabled; set => Set(ref _isVoucherEnabled, value); }
         private string _voucherCode;
-        public string VoucherCode { get { return _voucherCode; } set { _voucherCode = value; OnPropertyChanged(nameof(VoucherCode)); } }
+        public string VoucherCode { get => _voucherCode; set => Set(ref _voucherCode, value); }
         private string _origPriceCode;
-        public string OrigPriceCode { get { return _origPriceCode; } set { _origPriceCode = value; OnPropertyChanged(nameof(OrigPriceCode)); } }
+        public string OrigPriceCode { get => _origPriceCode; set => Set(ref _origPriceCode, value); }
         private decimal _taxAmount2;
-        public decimal TaxAmount2 { get { return _taxAmount2; } set { _taxAmount2 = value; OnPropertyChanged(nameof(TaxAmount2)); } }
+        public decimal TaxAmount2 { get => _taxAmount2; set => Set(ref _taxAmount2, value); }
         private bool _isNewInAdjust;
-        public bool IsNewInAdjust { get { return _isNewInAdjust; } set { _isNewInAdjust = value; OnPropertyChanged(nameof(IsNewInAdjust)); } }
+        public bool IsNewInAdjust { get => _isNewInAdjust; set => Set(ref _isNewInAdjust, value); }
         private string _userDataFromRequisition;
-        public string UserDataFromRequisition { get { return _userDataFromRequisition; } set { _userDataFromRequisition = value; OnPropertyChanged(nameof(UserDataFromRequisition)); } }
+        public string UserDataFromRequisition { get => _userDataFromRequisition; set => Set(ref _userDataFromRequisition, value); }
         private string _docLineNumber;
-        public string DocLineNumber { get { return _docLineNumber; } set { _docLineNumber = value; OnPropertyChanged(nameof(DocLineNumber)); } }
+        public string DocLineNumber { get => _docLineNumber; set => Set(ref _docLineNumber, value); }
         private bool _isNewInConvert;
-        public bool IsNewInConvert { get { return _isNewInConvert; } set { _isNewInConvert = value; OnPropertyChanged(nameof(IsNewInConvert)); } }
+        public bool IsNewInConvert { get => _isNewInConvert; set => Set(ref _isNewInConvert, value); }
         private decimal _lineAmount;
-        public decimal LineAmount { get { return _lineAmount; } set { _lineAmount = value; OnPropertyChanged(nameof(LineAmount)); } }
+        public decimal LineAmount { get => _lineAmount; set => Set(ref _lineAmount, value); }
         private decimal _manualTaxValue1;
-        public decimal ManualTaxValue1 { get { return _manualTaxValue1; } set { _manualTaxValue1 = value; OnPropertyChanged(nameof(ManualTaxValue1)); } }
+        public decimal ManualTaxValue1 { get => _manualTaxValue1; set => Set(ref _manualTaxValue1, value); }
         private decimal _manualTaxValue2;
-        public decimal ManualTaxValue2 { get { return _manualTaxValue2; } set { _manualTaxValue2 = value; OnPropertyChanged(nameof(ManualTaxValue2)); } }
+        public decimal ManualTaxValue2 { get => _manualTaxValue2; set => Set(ref _manualTaxValue2, value); }
         private decimal _manualTaxValue3;
-        public decimal ManualTaxValue3 { get { return _manualTaxValue3; } set { _manualTaxValue3 = value; OnPropertyChanged(nameof(ManualTaxValue3)); } }
+        public decimal ManualTaxValue3 { get => _manualTaxValue3; set => Set(ref _manualTaxValue3, value); }
         private int _upsellItemGuid;
-        public int UpsellItemGuid { get { return _upsellItemGuid; } set { _upsellItemGuid = value; OnPropertyChanged(nameof(UpsellItemGuid)); } }
+        public int UpsellItemGuid { get => _upsellItemGuid; set => Set(ref _upsellItemGuid, value); }
         private int _invItemID;
-        public int InvItemID { get { return _invItemID; } set { _invItemID = value; OnPropertyChanged(nameof(InvItemID)); } }
+        public int InvItemID { get => _invItemID; set => Set(ref _invItemID, value); }
         private decimal _quotedQty;
-        public decimal QuotedQty { get { return _quotedQty; } set { _quotedQty = value; OnPropertyChanged(nameof(QuotedQty)); } }
+        public decimal QuotedQty { get => _quotedQty; set => Set(ref _quotedQty, value); }
         private decimal _amountForUsedQty;
-        public decimal AmountForUsedQty { get { return _amountForUsedQty; } set { _amountForUsedQty = value; OnPropertyChanged(nameof(AmountForUsedQty)); } }
+        public decimal AmountForUsedQty { get => _amountForUsedQty; set => Set(ref _amountForUsedQty, value); }
         private int _processDocDTID;
-        public int ProcessDocDTID { get { return _processDocDTID; } set { _processDocDTID = value; OnPropertyChanged(nameof(ProcessDocDTID)); } }
+        public int ProcessDocDTID { get => _processDocDTID; set => Set(ref _processDocDTID, value); }
         private bool _isCashPrice;
-        public bool IsCashPrice { get { return _isCashPrice; } set { _isCashPrice = value; OnPropertyChanged(nameof(IsCashPrice)); } }
+        public bool IsCashPrice { get => _isCashPrice; set => Set(ref _isCashPrice, value); }
         private bool _isAutoBuild;
-        public bool IsAutoBuild { get { return _isAutoBuild; } set { _isAutoBuild = value; OnPropertyChanged(nameof(IsAutoBuild)); } }
+        public bool IsAutoBuild { get => _isAutoBuild; set => Set(ref _isAutoBuild, value); }
         private decimal _frgtValue;
-        public decimal FrgtValue { get { return _frgtValue; } set { _frgtValue = value; OnPropertyChanged(nameof(FrgtValue)); } }
+        public decimal FrgtValue { get => _frgtValue; set => Set(ref _frgtValue, value); }
         private decimal _workAmount;
-        public decimal WorkAmount { get { return _workAmount; } set { _workAmount = value; OnPropertyChanged(nameof(WorkAmount)); } }
+        public decimal WorkAmount { get => _workAmount; set => Set(ref _workAmount, value); }
         private decimal _taxAmount3;
-        public decimal TaxAmount3 { get { return _taxAmount3; } set { _taxAmount3 = value; OnPropertyChanged(nameof(TaxAmount3)); } }
+        public decimal TaxAmount3 { get => _taxAmount3; set => Set(ref _taxAmount3, value); }
         private bool _isApplyEmbeddedTypeQuantity;
-        public bool IsApplyEmbeddedTypeQuantity { get { return _isApplyEmbeddedTypeQuantity; } set { _isApplyEmbeddedTypeQuantity = value; OnPropertyChanged(nameof(IsApplyEmbeddedTypeQuantity)); } }
+        public bool IsApplyEmbeddedTypeQuantity { get => _isApplyEmbeddedTypeQuantity; set => Set(ref _isApplyEmbeddedTypeQuantity, value); }
         private bool _isDAToSI;
-        public bool IsDAToSI { get { return _isDAToSI; } set { _isDAToSI = value; OnPropertyChanged(nameof(IsDAToSI)); } }
+        public bool IsDAToSI { get => _isDAToSI; set => Set(ref _isDAToSI, value); }
         private string _dADocNum;
-        public string DADocNum { get { return _dADocNum; } set { _dADocNum = value; OnPropertyChanged(nameof(DADocNum)); } }
+        public string DADocNum { get => _dADocNum; set => Set(ref _dADocNum, value); }
         private string _inventoryTaxCode;
-        public string InventoryTaxCode { get { return _inventoryTaxCode; } set { _inventoryTaxCode = value; OnPropertyChanged(nameof(InventoryTaxCode)); } }
+        public string InventoryTaxCode { get => _inventoryTaxCode; set => Set(ref _inventoryTaxCode, value); }
         private decimal _sOMarginPercentage;
-        public decimal SOMarginPercentage { get { return _sOMarginPercentage; } set { _sOMarginPercentage = value; OnPropertyChanged(nameof(SOMarginPercentage)); } }
+        public decimal SOMarginPercentage { get => _sOMarginPercentage; set => Set(ref _sOMarginPercentage, value); }
         private bool _serialValid;
-        public bool SerialValid { get { return _serialValid; } set { _serialValid = value; OnPropertyChanged(nameof(SerialValid)); } }
+        public bool SerialValid { get => _serialValid; set => Set(ref _serialValid, value); }
         private decimal _standardCost;
-        public decimal StandardCost { get { return _standardCost; } set { _standardCost = value; OnPropertyChanged(nameof(StandardCost)); } }
+        public decimal StandardCost { get => _standardCost; set => Set(ref _standardCost, value); }
         private bool _isGPCell;
-        public bool IsGPCell { get { return _isGPCell; } set { _isGPCell = value; OnPropertyChanged(nameof(IsGPCell)); } }
+        public bool IsGPCell { get => _isGPCell; set => Set(ref _isGPCell, value); }
         private decimal _netPercentage;
-        public decimal NetPercentage { get { return _netPercentage; } set { _netPercentage = value; OnPropertyChanged(nameof(NetPercentage)); } }
+        public decimal NetPercentage { get => _netPercentage; set => Set(ref _netPercentage, value); }
         private decimal _discountAmount;
-        public decimal DiscountAmount { get { return _discountAmount; } set { _discountAmount = value; OnPropertyChanged(nameof(DiscountAmount)); } }
+        public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private string _hSCode;
-        public string HSCode { get { return _hSCode; } set { _hSCode = value; OnPropertyChanged(nameof(HSCode)); } }
+        public string HSCode { get => _hSCode; set => Set(ref _hSCode, value); }
         private string _hSDesc;
-        public string HSDesc { get { return _hSDesc; } set { _hSDesc = value; OnPropertyChanged(nameof(HSDesc)); } }
+        public string HSDesc { get => _hSDesc; set => Set(ref _hSDesc, value); }
         private string _salesDecimalQty;
-        public string SalesDecimalQty { get { return _salesDecimalQty; } set { _salesDecimalQty = value; OnPropertyChanged(nameof(SalesDecimalQty)); } }
+        public string SalesDecimalQty { get => _salesDecimalQty; set => Set(ref _salesDecimalQty, value); }
         private int _invItemUnitID;
-        public int InvItemUnitID { get { return _invItemUnitID; } set { _invItemUnitID = value; OnPropertyChanged(nameof(InvItemUnitID)); } }
+        public int InvItemUnitID { get => _invItemUnitID; set => Set(ref _invItemUnitID, value); }
         private int _locID;
-        public int LocID { get { return _locID; } set { _locID = value; OnPropertyChanged(nameof(LocID)); } }
+        public int LocID { get => _locID; set => Set(ref _locID, value); }
         private string _taxObjectByte;
-        public string TaxObjectByte { get { return _taxObjectByte; } set { _taxObjectByte = value; OnPropertyChanged(nameof(TaxObjectByte)); } }
+        public string TaxObjectByte { get => _taxObjectByte; set => Set(ref _taxObjectByte, value); }
         private Guid _inventoryGUID;
-        public Guid InventoryGUID { get { return _inventoryGUID; } set { _inventoryGUID = value; OnPropertyChanged(nameof(InventoryGUID)); } }
+        public Guid InventoryGUID { get => _inventoryGUID; set => Set(ref _inventoryGUID, value); }
         private bool _isDimensionsRequired;
-        public bool IsDimensionsRequired { get { return _isDimensionsRequired; } set { _isDimensionsRequired = value; OnPropertyChanged(nameof(IsDimensionsRequired)); } }
+        public bool IsDimensionsRequired { get => _isDimensionsRequired; set => Set(ref _isDimensionsRequired, value); }
         private string _locationName;
-        public string LocationName { get { return _locationName; } set { _locationName = value; OnPropertyChanged(nameof(LocationName)); } }
+        public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
         private decimal _stockQuantity;
-        public decimal StockQuantity { get { return _stockQuantity; } set { _stockQuantity = value; OnPropertyChanged(nameof(StockQuantity)); } }
+        public decimal StockQuantity { get => _stockQuantity; set => Set(ref _stockQuantity, value); }
         private decimal _orgStockQuantity;
-        public decimal OrgStockQuantity { get { return _orgStockQuantity; } set { _orgStockQuantity = value; OnPropertyChanged(nameof(OrgStockQuantity)); } }
+        public decimal OrgStockQuantity { get => _orgStockQuantity; set => Set(ref _orgStockQuantity, value); }
         private decimal _costPrice;
-        public decimal CostPrice { get { return _costPrice; } set { _costPrice = value; OnPropertyChanged(nameof(CostPrice)); } }
+        public decimal CostPrice { get => _costPrice; set => Set(ref _costPrice, value); }
         private decimal _origCostPrice;
-        public decimal OrigCostPrice { get { return _origCostPrice; } set { _origCostPrice = value; OnPropertyChanged(nameof(OrigCostPrice)); } }
+        public decimal OrigCostPrice { get => _origCostPrice; set => Set(ref _origCostPrice, value); }
         private string _inventoryType;
-        public string InventoryType { get { return _inventoryType; } set { _inventoryType = value; OnPropertyChanged(nameof(InventoryType)); } }
+        public string InventoryType { get => _inventoryType; set => Set(ref _inventoryType, value); }
         private bool _isBuyoutItem;
-        public bool IsBuyoutItem { get { return _isBuyoutItem; } set { _isBuyoutItem = value; OnPropertyChanged(nameof(IsBuyoutItem)); } }
+        public bool IsBuyoutItem { get => _isBuyoutItem; set => Set(ref _isBuyoutItem, value); }
         private int _vatType;
-        public int VatType { get { return _vatType; } set { _vatType = value; OnPropertyChanged(nameof(VatType)); } }
+        public int VatType { get => _vatType; set => Set(ref _vatType, value); }
         private bool _taxCodeIsValid;
-        public bool TaxCodeIsValid { get { return _taxCodeIsValid; } set { _taxCodeIsValid = value; OnPropertyChanged(nameof(TaxCodeIsValid)); } }
+        public bool TaxCodeIsValid { get => _taxCodeIsValid; set => Set(ref _taxCodeIsValid, value); }
         private decimal _marginAmount;
-        public decimal MarginAmount { get { return _marginAmount; } set { _marginAmount = value; OnPropertyChanged(nameof(MarginAmount)); } }
+        public decimal MarginAmount { get => _marginAmount; set => Set(ref _marginAmount, value); }
         private bool _isCashAmountApplied;
-        public bool IsCashAmountApplied { get { return _isCashAmountApplied; } set { _isCashAmountApplied = value; OnPropertyChanged(nameof(IsCashAmountApplied)); } }
+        public bool IsCashAmountApplied { get => _isCashAmountApplied; set => Set(ref _isCashAmountApplied, value); }
         private decimal _amountIncTax;
-        public decimal AmountIncTax { get { return _amountIncTax; } set { _amountIncTax = value; OnPropertyChanged(nameof(AmountIncTax)); } }
+        public decimal AmountIncTax { get => _amountIncTax; set => Set(ref _amountIncTax, value); }
         private string _allocateInv;
-        public string AllocateInv { get { return _allocateInv; } set { _allocateInv = value; OnPropertyChanged(nameof(AllocateInv)); } }
+        public string AllocateInv { get => _allocateInv; set => Set(ref _allocateInv, value); }
         private bool _isBuyout;
-        public bool IsBuyout { get { return _isBuyout; } set { _isBuyout = value; OnPropertyChanged(nameof(IsBuyout)); } }
+        public bool IsBuyout { get => _isBuyout; set => Set(ref _isBuyout, value); }
         private bool _isRowReadOnly;
-        public bool IsRowReadOnly { get { return _isRowReadOnly; } set { _isRowReadOnly = value; OnPropertyChanged(nameof(IsRowReadOnly)); } }
+        public bool IsRowReadOnly { get => _isRowReadOnly; set => Set(ref _isRowReadOnly, value); }
         private string _evolveKeyForPricingGP;
-        public string EvolveKeyForPricingGP { get { return _evolveKeyForPricingGP; } set { _evolveKeyForPricingGP = value; OnPropertyChanged(nameof(EvolveKeyForPricingGP)); } }
+        public string EvolveKeyForPricingGP { get => _evolveKeyForPricingGP; set => Set(ref _evolveKeyForPricingGP, value); }
         private decimal _headerDiscLabelAmount;
-        public decimal HeaderDiscLabelAmount { get { return _headerDiscLabelAmount; } set { _headerDiscLabelAmount = value; OnPropertyChanged(nameof(HeaderDiscLabelAmount)); } }
+        public decimal HeaderDiscLabelAmount { get => _headerDiscLabelAmount; set => Set(ref _headerDiscLabelAmount, value); }
         private string _priceCode;
-        public string PriceCode { get { return _priceCode; } set { _priceCode = value; OnPropertyChanged(nameof(PriceCode)); } }
+        public string PriceCode { get => _priceCode; set => Set(ref _priceCode, value); }
         private bool _isForeignCurrency;
-        public bool IsForeignCurrency { get { return _isForeignCurrency; } set { _isForeignCurrency = value; OnPropertyChanged(nameof(IsForeignCurrency)); } }
+        public bool IsForeignCurrency { get => _isForeignCurrency; set => Set(ref _isForeignCurrency, value); }
         private string _multiCurrencyProfileCode;
-        public string MultiCurrencyProfileCode { get { return _multiCurrencyProfileCode; } set { _multiCurrencyProfileCode = value; OnPropertyChanged(nameof(MultiCurrencyProfileCode)); } }
+        public string MultiCurrencyProfileCode { get => _multiCurrencyProfileCode; set => Set(ref _multiCurrencyProfileCode, value); }
         private string _priceFractionRounding;
-        public string PriceFractionRounding { get { return _priceFractionRounding; } set { _priceFractionRounding = value; OnPropertyChanged(nameof(PriceFractionRounding)); } }
+        public string PriceFractionRounding { get => _priceFractionRounding; set => Set(ref _priceFractionRounding, value); }
         private decimal _tradeDiscAmount;
-        public decimal TradeDiscAmount { get { return _tradeDiscAmount; } set { _tradeDiscAmount = value; OnPropertyChanged(nameof(TradeDiscAmount)); } }
+        public decimal TradeDiscAmount { get => _tradeDiscAmount; set => Set(ref _tradeDiscAmount, value); }
         private bool _sVCBased;
-        public bool SVCBased { get { return _sVCBased; } set { _sVCBased = value; OnPropertyChanged(nameof(SVCBased)); } }
+        public bool SVCBased { get => _sVCBased; set => Set(ref _sVCBased, value); }
         private bool _invoiceFirm;
-        public bool InvoiceFirm { get { return _invoiceFirm; } set { _invoiceFirm = value; OnPropertyChanged(nameof(InvoiceFirm)); } }
+        public bool InvoiceFirm { get => _invoiceFirm; set => Set(ref _invoiceFirm, value); }
         private bool _isMajorDimension;
-        public bool IsMajorDimension { get { return _isMajorDimension; } set { _isMajorDimension = value; OnPropertyChanged(nameof(IsMajorDimension)); } }
+        public bool IsMajorDimension { get => _isMajorDimension; set => Set(ref _isMajorDimension, value); }
         private int _mEmployeeNumber;
-        public int MEmployeeNumber { get { return _mEmployeeNumber; } set { _mEmployeeNumber = value; OnPropertyChanged(nameof(MEmployeeNumber)); } }
+        public int MEmployeeNumber { get => _mEmployeeNumber; set => Set(ref _mEmployeeNumber, value); }
         private bool _invLinked;
-        public bool InvLinked { get { return _invLinked; } set { _invLinked = value; OnPropertyChanged(nameof(InvLinked)); } }
+        public bool InvLinked { get => _invLinked; set => Set(ref _invLinked, value); }
         private decimal _buyoutDelInvQty;
-        public decimal BuyoutDelInvQty { get { return _buyoutDelInvQty; } set { _buyoutDelInvQty = value; OnPropertyChanged(nameof(BuyoutDelInvQty)); } }
+        public decimal BuyoutDelInvQty { get => _buyoutDelInvQty; set => Set(ref _buyoutDelInvQty, value); }
         private bool _isInventoryLot;
-        public bool IsInventoryLot { get { return _isInventoryLot; } set { _isInventoryLot = value; OnPropertyChanged(nameof(IsInventoryLot)); } }
+        public bool IsInventoryLot { get => _isInventoryLot; set => Set(ref _isInventoryLot, value); }
         private bool _isMethod;
-        public bool IsMethod { get { return _isMethod; } set { _isMethod = value; OnPropertyChanged(nameof(IsMethod)); } }
+        public bool IsMethod { get => _isMethod; set => Set(ref _isMethod, value); }
         private string _rEName;
-        public string REName { get { return _rEName; } set { _rEName = value; OnPropertyChanged(nameof(REName)); } }
+        public string REName { get => _rEName; set => Set(ref _rEName, value); }
         private bool _isDeletedRow;
-        public bool IsDeletedRow { get { return _isDeletedRow; } set { _isDeletedRow = value; OnPropertyChanged(nameof(IsDeletedRow)); } }
+        public bool IsDeletedRow { get => _isDeletedRow; set => Set(ref _isDeletedRow, value); }
     }
 
     public partial class SalesHelperEntity : BaseEntity
     {
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _salesEntities;
-        public string SalesEntities { get { return _salesEntities; } set { _salesEntities = value; OnPropertyChanged(nameof(SalesEntities)); } }
+        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private long _nextInvoiceNumber;
-        public long NextInvoiceNumber { get { return _nextInvoiceNumber; } set { _nextInvoiceNumber = value; OnPropertyChanged(nameof(NextInvoiceNumber)); } }
+        public long NextInvoiceNumber { get => _nextInvoiceNumber; set => Set(ref _nextInvoiceNumber, value); }
         private long _nextQuoteNumber;
-        public long NextQuoteNumber { get { return _nextQuoteNumber; } set { _nextQuoteNumber = value; OnPropertyChanged(nameof(NextQuoteNumber)); } }
+        public long NextQuoteNumber { get => _nextQuoteNumber; set => Set(ref _nextQuoteNumber, value); }
         private string _documentType;
-        public string DocumentType { get { return _documentType; } set { _documentType = value; OnPropertyChanged(nameof(DocumentType)); } }
+        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private long _nextSONumber;
-        public long NextSONumber { get { return _nextSONumber; } set { _nextSONumber = value; OnPropertyChanged(nameof(NextSONumber)); } }
+        public long NextSONumber { get => _nextSONumber; set => Set(ref _nextSONumber, value); }
         private long _nextCNNumber;
-        public long NextCNNumber { get { return _nextCNNumber; } set { _nextCNNumber = value; OnPropertyChanged(nameof(NextCNNumber)); } }
+        public long NextCNNumber { get => _nextCNNumber; set => Set(ref _nextCNNumber, value); }
         private string _exceptionData;
-        public string ExceptionData { get { return _exceptionData; } set { _exceptionData = value; OnPropertyChanged(nameof(ExceptionData)); } }
+        public string ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
         private decimal _discountAmount;
-        public decimal DiscountAmount { get { return _discountAmount; } set { _discountAmount = value; OnPropertyChanged(nameof(DiscountAmount)); } }
+        public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _tempGuid;
-        public string TempGuid { get { return _tempGuid; } set { _tempGuid = value; OnPropertyChanged(nameof(TempGuid)); } }
+        public string TempGuid { get => _tempGuid; set => Set(ref _tempGuid, value); }
         private decimal _discountPercentage;
-        public decimal DiscountPercentage { get { return _discountPercentage; } set { _discountPercentage = value; OnPropertyChanged(nameof(DiscountPercentage)); } }
+        public decimal DiscountPercentage { get => _discountPercentage; set => Set(ref _discountPercentage, value); }
         private long _nextCRNumber;
-        public long NextCRNumber { get { return _nextCRNumber; } set { _nextCRNumber = value; OnPropertyChanged(nameof(NextCRNumber)); } }
+        public long NextCRNumber { get => _nextCRNumber; set => Set(ref _nextCRNumber, value); }
         private decimal _totalLaybyTendered;
-        public decimal TotalLaybyTendered { get { return _totalLaybyTendered; } set { _totalLaybyTendered = value; OnPropertyChanged(nameof(TotalLaybyTendered)); } }
+        public decimal TotalLaybyTendered { get => _totalLaybyTendered; set => Set(ref _totalLaybyTendered, value); }
         private string _invNumber;
-        public string InvNumber { get { return _invNumber; } set { _invNumber = value; OnPropertyChanged(nameof(InvNumber)); } }
+        public string InvNumber { get => _invNumber; set => Set(ref _invNumber, value); }
         private string _sONumber;
-        public string SONumber { get { return _sONumber; } set { _sONumber = value; OnPropertyChanged(nameof(SONumber)); } }
+        public string SONumber { get => _sONumber; set => Set(ref _sONumber, value); }
         private string _quoteNumber;
-        public string QuoteNumber { get { return _quoteNumber; } set { _quoteNumber = value; OnPropertyChanged(nameof(QuoteNumber)); } }
+        public string QuoteNumber { get => _quoteNumber; set => Set(ref _quoteNumber, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private decimal _deliveryCost;
-        public decimal DeliveryCost { get { return _deliveryCost; } set { _deliveryCost = value; OnPropertyChanged(nameof(DeliveryCost)); } }
+        public decimal DeliveryCost { get => _deliveryCost; set => Set(ref _deliveryCost, value); }
         private decimal _totalWeight;
-        public decimal TotalWeight { get { return _totalWeight; } set { _totalWeight = value; OnPropertyChanged(nameof(TotalWeight)); } }
+        public decimal TotalWeight { get => _totalWeight; set => Set(ref _totalWeight, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private string _cNNumber;
-        public string CNNumber { get { return _cNNumber; } set { _cNNumber = value; OnPropertyChanged(nameof(CNNumber)); } }
+        public string CNNumber { get => _cNNumber; set => Set(ref _cNNumber, value); }
         private string _cRNumber;
-        public string CRNumber { get { return _cRNumber; } set { _cRNumber = value; OnPropertyChanged(nameof(CRNumber)); } }
+        public string CRNumber { get => _cRNumber; set => Set(ref _cRNumber, value); }
         private string _creditNote;
-        public string CreditNote { get { return _creditNote; } set { _creditNote = value; OnPropertyChanged(nameof(CreditNote)); } }
+        public string CreditNote { get => _creditNote; set => Set(ref _creditNote, value); }
         private string _creditRequest;
-        public string CreditRequest { get { return _creditRequest; } set { _creditRequest = value; OnPropertyChanged(nameof(CreditRequest)); } }
+        public string CreditRequest { get => _creditRequest; set => Set(ref _creditRequest, value); }
         private string _selectedCreditNote;
-        public string SelectedCreditNote { get { return _selectedCreditNote; } set { _selectedCreditNote = value; OnPropertyChanged(nameof(SelectedCreditNote)); } }
+        public string SelectedCreditNote { get => _selectedCreditNote; set => Set(ref _selectedCreditNote, value); }
         private string _title;
-        public string Title { get { return _title; } set { _title = value; OnPropertyChanged(nameof(Title)); } }
+        public string Title { get => _title; set => Set(ref _title, value); }
         private bool _isAdjusting;
-        public bool IsAdjusting { get { return _isAdjusting; } set { _isAdjusting = value; OnPropertyChanged(nameof(IsAdjusting)); } }
+        public bool IsAdjusting { get => _isAdjusting; set => Set(ref _isAdjusting, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private decimal _exchangeValue;
-        public decimal ExchangeValue { get { return _exchangeValue; } set { _exchangeValue = value; OnPropertyChanged(nameof(ExchangeValue)); } }
+        public decimal ExchangeValue { get => _exchangeValue; set => Set(ref _exchangeValue, value); }
         private string _selectedSalesPerson;
-        public string SelectedSalesPerson { get { return _selectedSalesPerson; } set { _selectedSalesPerson = value; OnPropertyChanged(nameof(SelectedSalesPerson)); } }
+        public string SelectedSalesPerson { get => _selectedSalesPerson; set => Set(ref _selectedSalesPerson, value); }
         private string _selectedDepartment;
-        public string SelectedDepartment { get { return _selectedDepartment; } set { _selectedDepartment = value; OnPropertyChanged(nameof(SelectedDepartment)); } }
+        public string SelectedDepartment { get => _selectedDepartment; set => Set(ref _selectedDepartment, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private string _subFormatted;
-        public string SubFormatted { get { return _subFormatted; } set { _subFormatted = value; OnPropertyChanged(nameof(SubFormatted)); } }
+        public string SubFormatted { get => _subFormatted; set => Set(ref _subFormatted, value); }
         private string _discountFormatted;
-        public string DiscountFormatted { get { return _discountFormatted; } set { _discountFormatted = value; OnPropertyChanged(nameof(DiscountFormatted)); } }
+        public string DiscountFormatted { get => _discountFormatted; set => Set(ref _discountFormatted, value); }
         private string _vATFormatted;
-        public string VATFormatted { get { return _vATFormatted; } set { _vATFormatted = value; OnPropertyChanged(nameof(VATFormatted)); } }
+        public string VATFormatted { get => _vATFormatted; set => Set(ref _vATFormatted, value); }
         private string _totalFormatted;
-        public string TotalFormatted { get { return _totalFormatted; } set { _totalFormatted = value; OnPropertyChanged(nameof(TotalFormatted)); } }
+        public string TotalFormatted { get => _totalFormatted; set => Set(ref _totalFormatted, value); }
         private string _deliveryCostFormatted;
-        public string DeliveryCostFormatted { get { return _deliveryCostFormatted; } set { _deliveryCostFormatted = value; OnPropertyChanged(nameof(DeliveryCostFormatted)); } }
+        public string DeliveryCostFormatted { get => _deliveryCostFormatted; set => Set(ref _deliveryCostFormatted, value); }
         private decimal _totalVolWeight;
-        public decimal TotalVolWeight { get { return _totalVolWeight; } set { _totalVolWeight = value; OnPropertyChanged(nameof(TotalVolWeight)); } }
+        public decimal TotalVolWeight { get => _totalVolWeight; set => Set(ref _totalVolWeight, value); }
         private List<AuthorizeTrackingEntity> _authorizeTrackingList;
-        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get { return _authorizeTrackingList; } set { _authorizeTrackingList = value; OnPropertyChanged(nameof(AuthorizeTrackingList)); } }
+        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get => _authorizeTrackingList; set => Set(ref _authorizeTrackingList, value); }
         private bool _pL_DepartmentsEnabled;
-        public bool PL_DepartmentsEnabled { get { return _pL_DepartmentsEnabled; } set { _pL_DepartmentsEnabled = value; OnPropertyChanged(nameof(PL_DepartmentsEnabled)); } }
+        public bool PL_DepartmentsEnabled { get => _pL_DepartmentsEnabled; set => Set(ref _pL_DepartmentsEnabled, value); }
         private long _nextLBNumber;
-        public long NextLBNumber { get { return _nextLBNumber; } set { _nextLBNumber = value; OnPropertyChanged(nameof(NextLBNumber)); } }
+        public long NextLBNumber { get => _nextLBNumber; set => Set(ref _nextLBNumber, value); }
         private bool _isFixDocNumber;
-        public bool IsFixDocNumber { get { return _isFixDocNumber; } set { _isFixDocNumber = value; OnPropertyChanged(nameof(IsFixDocNumber)); } }
+        public bool IsFixDocNumber { get => _isFixDocNumber; set => Set(ref _isFixDocNumber, value); }
         private bool _isCreditRequestConvert;
-        public bool IsCreditRequestConvert { get { return _isCreditRequestConvert; } set { _isCreditRequestConvert = value; OnPropertyChanged(nameof(IsCreditRequestConvert)); } }
+        public bool IsCreditRequestConvert { get => _isCreditRequestConvert; set => Set(ref _isCreditRequestConvert, value); }
         private string _customerCurrencyCode;
-        public string CustomerCurrencyCode { get { return _customerCurrencyCode; } set { _customerCurrencyCode = value; OnPropertyChanged(nameof(CustomerCurrencyCode)); } }
+        public string CustomerCurrencyCode { get => _customerCurrencyCode; set => Set(ref _customerCurrencyCode, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private DateTime? _field13;
-        public DateTime? Field13 { get { return _field13; } set { _field13 = value; OnPropertyChanged(nameof(Field13)); } }
+        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
-        public DateTime? Field14 { get { return _field14; } set { _field14 = value; OnPropertyChanged(nameof(Field14)); } }
+        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _isSalesFreehandQuotes;
-        public bool IsSalesFreehandQuotes { get { return _isSalesFreehandQuotes; } set { _isSalesFreehandQuotes = value; OnPropertyChanged(nameof(IsSalesFreehandQuotes)); } }
+        public bool IsSalesFreehandQuotes { get => _isSalesFreehandQuotes; set => Set(ref _isSalesFreehandQuotes, value); }
         private bool _taxNotSetup;
-        public bool TaxNotSetup { get { return _taxNotSetup; } set { _taxNotSetup = value; OnPropertyChanged(nameof(TaxNotSetup)); } }
+        public bool TaxNotSetup { get => _taxNotSetup; set => Set(ref _taxNotSetup, value); }
         private string _cookie;
-        public string Cookie { get { return _cookie; } set { _cookie = value; OnPropertyChanged(nameof(Cookie)); } }
+        public string Cookie { get => _cookie; set => Set(ref _cookie, value); }
         private string _existingDANumber;
-        public string ExistingDANumber { get { return _existingDANumber; } set { _existingDANumber = value; OnPropertyChanged(nameof(ExistingDANumber)); } }
+        public string ExistingDANumber { get => _existingDANumber; set => Set(ref _existingDANumber, value); }
         private bool _isBookMarkChkVisible;
-        public bool IsBookMarkChkVisible { get { return _isBookMarkChkVisible; } set { _isBookMarkChkVisible = value; OnPropertyChanged(nameof(IsBookMarkChkVisible)); } }
+        public bool IsBookMarkChkVisible { get => _isBookMarkChkVisible; set => Set(ref _isBookMarkChkVisible, value); }
         private string _pL_POSDrawerSessionID;
-        public string PL_POSDrawerSessionID { get { return _pL_POSDrawerSessionID; } set { _pL_POSDrawerSessionID = value; OnPropertyChanged(nameof(PL_POSDrawerSessionID)); } }
+        public string PL_POSDrawerSessionID { get => _pL_POSDrawerSessionID; set => Set(ref _pL_POSDrawerSessionID, value); }
         private AutoCompleteEntity _autoCompleteEntity;
-        public AutoCompleteEntity AutoCompleteEntity { get { return _autoCompleteEntity; } set { _autoCompleteEntity = value; OnPropertyChanged(nameof(AutoCompleteEntity)); } }
+        public AutoCompleteEntity AutoCompleteEntity { get => _autoCompleteEntity; set => Set(ref _autoCompleteEntity, value); }
         private string _additionalInfo;
-        public string AdditionalInfo { get { return _additionalInfo; } set { _additionalInfo = value; OnPropertyChanged(nameof(AdditionalInfo)); } }
+        public string AdditionalInfo { get => _additionalInfo; set => Set(ref _additionalInfo, value); }
         private string _selectedStatusType;
-        public string SelectedStatusType { get { return _selectedStatusType; } set { _selectedStatusType = value; OnPropertyChanged(nameof(SelectedStatusType)); } }
+        public string SelectedStatusType { get => _selectedStatusType; set => Set(ref _selectedStatusType, value); }
         private bool _isDeliveryMethodVisible;
-        public bool IsDeliveryMethodVisible { get { return _isDeliveryMethodVisible; } set { _isDeliveryMethodVisible = value; OnPropertyChanged(nameof(IsDeliveryMethodVisible)); } }
+        public bool IsDeliveryMethodVisible { get => _isDeliveryMethodVisible; set => Set(ref _isDeliveryMethodVisible, value); }
         private string _selectedDeliveryMethod;
-        public string SelectedDeliveryMethod { get { return _selectedDeliveryMethod; } set { _selectedDeliveryMethod = value; OnPropertyChanged(nameof(SelectedDeliveryMethod)); } }
+        public string SelectedDeliveryMethod { get => _selectedDeliveryMethod; set => Set(ref _selectedDeliveryMethod, value); }
         private string _existingQuoteNumber;
-        public string ExistingQuoteNumber { get { return _existingQuoteNumber; } set { _existingQuoteNumber = value; OnPropertyChanged(nameof(ExistingQuoteNumber)); } }
+        public string ExistingQuoteNumber { get => _existingQuoteNumber; set => Set(ref _existingQuoteNumber, value); }
         private bool _isProjNotAllocAll;
-        public bool IsProjNotAllocAll { get { return _isProjNotAllocAll; } set { _isProjNotAllocAll = value; OnPropertyChanged(nameof(IsProjNotAllocAll)); } }
+        public bool IsProjNotAllocAll { get => _isProjNotAllocAll; set => Set(ref _isProjNotAllocAll, value); }
         private bool _isOnAccount;
-        public bool IsOnAccount { get { return _isOnAccount; } set { _isOnAccount = value; OnPropertyChanged(nameof(IsOnAccount)); } }
+        public bool IsOnAccount { get => _isOnAccount; set => Set(ref _isOnAccount, value); }
         private string _splitPaymentTenderTypeEntities;
-        public string SplitPaymentTenderTypeEntities { get { return _splitPaymentTenderTypeEntities; } set { _splitPaymentTenderTypeEntities = value; OnPropertyChanged(nameof(SplitPaymentTenderTypeEntities)); } }
+        public string SplitPaymentTenderTypeEntities { get => _splitPaymentTenderTypeEntities; set => Set(ref _splitPaymentTenderTypeEntities, value); }
         private decimal _splitPaymentCashAmount;
-        public decimal SplitPaymentCashAmount { get { return _splitPaymentCashAmount; } set { _splitPaymentCashAmount = value; OnPropertyChanged(nameof(SplitPaymentCashAmount)); } }
+        public decimal SplitPaymentCashAmount { get => _splitPaymentCashAmount; set => Set(ref _splitPaymentCashAmount, value); }
         private decimal _splitPaymentChangeAmount;
-        public decimal SplitPaymentChangeAmount { get { return _splitPaymentChangeAmount; } set { _splitPaymentChangeAmount = value; OnPropertyChanged(nameof(SplitPaymentChangeAmount)); } }
+        public decimal SplitPaymentChangeAmount { get => _splitPaymentChangeAmount; set => Set(ref _splitPaymentChangeAmount, value); }
         private string _splitPaymentChangeAmountFormatted;
-        public string SplitPaymentChangeAmountFormatted { get { return _splitPaymentChangeAmountFormatted; } set { _splitPaymentChangeAmountFormatted = value; OnPropertyChanged(nameof(SplitPaymentChangeAmountFormatted)); } }
+        public string SplitPaymentChangeAmountFormatted { get => _splitPaymentChangeAmountFormatted; set => Set(ref _splitPaymentChangeAmountFormatted, value); }
         private decimal _orderTotalNonAccountPaymentSplitPmt;
-        public decimal OrderTotalNonAccountPaymentSplitPmt { get { return _orderTotalNonAccountPaymentSplitPmt; } set { _orderTotalNonAccountPaymentSplitPmt = value; OnPropertyChanged(nameof(OrderTotalNonAccountPaymentSplitPmt)); } }
+        public decimal OrderTotalNonAccountPaymentSplitPmt { get => _orderTotalNonAccountPaymentSplitPmt; set => Set(ref _orderTotalNonAccountPaymentSplitPmt, value); }
         private string _lBNumber;
-        public string LBNumber { get { return _lBNumber; } set { _lBNumber = value; OnPropertyChanged(nameof(LBNumber)); } }
+        public string LBNumber { get => _lBNumber; set => Set(ref _lBNumber, value); }
         private long _nextRCNumber;
-        public long NextRCNumber { get { return _nextRCNumber; } set { _nextRCNumber = value; OnPropertyChanged(nameof(NextRCNumber)); } }
+        public long NextRCNumber { get => _nextRCNumber; set => Set(ref _nextRCNumber, value); }
         private ZambiaCountryTransactionHelperEntity _zambiaCountryTransactionHelperEntity;
-        public ZambiaCountryTransactionHelperEntity ZambiaCountryTransactionHelperEntity { get { return _zambiaCountryTransactionHelperEntity; } set { _zambiaCountryTransactionHelperEntity = value; OnPropertyChanged(nameof(ZambiaCountryTransactionHelperEntity)); } }
+        public ZambiaCountryTransactionHelperEntity ZambiaCountryTransactionHelperEntity { get => _zambiaCountryTransactionHelperEntity; set => Set(ref _zambiaCountryTransactionHelperEntity, value); }
         private KenyaCountryTransactionHelperEntity _kenyaCountryTransactionHelperEntity;
-        public KenyaCountryTransactionHelperEntity KenyaCountryTransactionHelperEntity { get { return _kenyaCountryTransactionHelperEntity; } set { _kenyaCountryTransactionHelperEntity = value; OnPropertyChanged(nameof(KenyaCountryTransactionHelperEntity)); } }
+        public KenyaCountryTransactionHelperEntity KenyaCountryTransactionHelperEntity { get => _kenyaCountryTransactionHelperEntity; set => Set(ref _kenyaCountryTransactionHelperEntity, value); }
         private bool _isUgandaCountryTransaction;
-        public bool IsUgandaCountryTransaction { get { return _isUgandaCountryTransaction; } set { _isUgandaCountryTransaction = value; OnPropertyChanged(nameof(IsUgandaCountryTransaction)); } }
+        public bool IsUgandaCountryTransaction { get => _isUgandaCountryTransaction; set => Set(ref _isUgandaCountryTransaction, value); }
         private decimal _totalForeign;
-        public decimal TotalForeign { get { return _totalForeign; } set { _totalForeign = value; OnPropertyChanged(nameof(TotalForeign)); } }
+        public decimal TotalForeign { get => _totalForeign; set => Set(ref _totalForeign, value); }
         private string _salesFQDocNumber;
-        public string SalesFQDocNumber { get { return _salesFQDocNumber; } set { _salesFQDocNumber = value; OnPropertyChanged(nameof(SalesFQDocNumber)); } }
+        public string SalesFQDocNumber { get => _salesFQDocNumber; set => Set(ref _salesFQDocNumber, value); }
         private bool _isBookmarkChecked;
-        public bool IsBookmarkChecked { get { return _isBookmarkChecked; } set { _isBookmarkChecked = value; OnPropertyChanged(nameof(IsBookmarkChecked)); } }
+        public bool IsBookmarkChecked { get => _isBookmarkChecked; set => Set(ref _isBookmarkChecked, value); }
         private bool _isBookmarkChkVisible;
-        public bool IsBookmarkChkVisible { get { return _isBookmarkChkVisible; } set { _isBookmarkChkVisible = value; OnPropertyChanged(nameof(IsBookmarkChkVisible)); } }
+        public bool IsBookmarkChkVisible { get => _isBookmarkChkVisible; set => Set(ref _isBookmarkChkVisible, value); }
         private bool _isActivateProcessingDoc;
-        public bool IsActivateProcessingDoc { get { return _isActivateProcessingDoc; } set { _isActivateProcessingDoc = value; OnPropertyChanged(nameof(IsActivateProcessingDoc)); } }
+        public bool IsActivateProcessingDoc { get => _isActivateProcessingDoc; set => Set(ref _isActivateProcessingDoc, value); }
         private string _selectedRevisionNumber;
-        public string SelectedRevisionNumber { get { return _selectedRevisionNumber; } set { _selectedRevisionNumber = value; OnPropertyChanged(nameof(SelectedRevisionNumber)); } }
+        public string SelectedRevisionNumber { get => _selectedRevisionNumber; set => Set(ref _selectedRevisionNumber, value); }
         private bool _isSPLineLevel;
-        public bool IsSPLineLevel { get { return _isSPLineLevel; } set { _isSPLineLevel = value; OnPropertyChanged(nameof(IsSPLineLevel)); } }
+        public bool IsSPLineLevel { get => _isSPLineLevel; set => Set(ref _isSPLineLevel, value); }
         private List<LineDimensionProfileEntity> _dimensionsList;
-        public List<LineDimensionProfileEntity> DimensionsList { get { return _dimensionsList; } set { _dimensionsList = value; OnPropertyChanged(nameof(DimensionsList)); } }
+        public List<LineDimensionProfileEntity> DimensionsList { get => _dimensionsList; set => Set(ref _dimensionsList, value); }
         private bool _isISTerm;
-        public bool IsISTerm { get { return _isISTerm; } set { _isISTerm = value; OnPropertyChanged(nameof(IsISTerm)); } }
+        public bool IsISTerm { get => _isISTerm; set => Set(ref _isISTerm, value); }
         private bool _pL_NonIntegratedStock;
-        public bool PL_NonIntegratedStock { get { return _pL_NonIntegratedStock; } set { _pL_NonIntegratedStock = value; OnPropertyChanged(nameof(PL_NonIntegratedStock)); } }
+        public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _existingSOSQNumber;
-        public string ExistingSOSQNumber { get { return _existingSOSQNumber; } set { _existingSOSQNumber = value; OnPropertyChanged(nameof(ExistingSOSQNumber)); } }
+        public string ExistingSOSQNumber { get => _existingSOSQNumber; set => Set(ref _existingSOSQNumber, value); }
         private string _paymentPlanTenderTypeEntities;
-        public string PaymentPlanTenderTypeEntities { get { return _paymentPlanTenderTypeEntities; } set { _paymentPlanTenderTypeEntities = value; OnPropertyChanged(nameof(PaymentPlanTenderTypeEntities)); } }
+        public string PaymentPlanTenderTypeEntities { get => _paymentPlanTenderTypeEntities; set => Set(ref _paymentPlanTenderTypeEntities, value); }
         private decimal _paymentPlanChangeAmount;
-        public decimal PaymentPlanChangeAmount { get { return _paymentPlanChangeAmount; } set { _paymentPlanChangeAmount = value; OnPropertyChanged(nameof(PaymentPlanChangeAmount)); } }
+        public decimal PaymentPlanChangeAmount { get => _paymentPlanChangeAmount; set => Set(ref _paymentPlanChangeAmount, value); }
         private bool _isQuoteToInvoice;
-        public bool IsQuoteToInvoice { get { return _isQuoteToInvoice; } set { _isQuoteToInvoice = value; OnPropertyChanged(nameof(IsQuoteToInvoice)); } }
+        public bool IsQuoteToInvoice { get => _isQuoteToInvoice; set => Set(ref _isQuoteToInvoice, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private string _currentUserRCNumber;
-        public string CurrentUserRCNumber { get { return _currentUserRCNumber; } set { _currentUserRCNumber = value; OnPropertyChanged(nameof(CurrentUserRCNumber)); } }
+        public string CurrentUserRCNumber { get => _currentUserRCNumber; set => Set(ref _currentUserRCNumber, value); }
         private bool _isAutoApplyCreditNotes;
-        public bool IsAutoApplyCreditNotes { get { return _isAutoApplyCreditNotes; } set { _isAutoApplyCreditNotes = value; OnPropertyChanged(nameof(IsAutoApplyCreditNotes)); } }
+        public bool IsAutoApplyCreditNotes { get => _isAutoApplyCreditNotes; set => Set(ref _isAutoApplyCreditNotes, value); }
         private decimal _optionalFieldsValue;
-        public decimal OptionalFieldsValue { get { return _optionalFieldsValue; } set { _optionalFieldsValue = value; OnPropertyChanged(nameof(OptionalFieldsValue)); } }
+        public decimal OptionalFieldsValue { get => _optionalFieldsValue; set => Set(ref _optionalFieldsValue, value); }
         private Guid _profitCenterUID;
-        public Guid ProfitCenterUID { get { return _profitCenterUID; } set { _profitCenterUID = value; OnPropertyChanged(nameof(ProfitCenterUID)); } }
+        public Guid ProfitCenterUID { get => _profitCenterUID; set => Set(ref _profitCenterUID, value); }
         private decimal _matrixSubTotal;
-        public decimal MatrixSubTotal { get { return _matrixSubTotal; } set { _matrixSubTotal = value; OnPropertyChanged(nameof(MatrixSubTotal)); } }
+        public decimal MatrixSubTotal { get => _matrixSubTotal; set => Set(ref _matrixSubTotal, value); }
         private string _matrixSubTotalTag;
-        public string MatrixSubTotalTag { get { return _matrixSubTotalTag; } set { _matrixSubTotalTag = value; OnPropertyChanged(nameof(MatrixSubTotalTag)); } }
+        public string MatrixSubTotalTag { get => _matrixSubTotalTag; set => Set(ref _matrixSubTotalTag, value); }
         private decimal _discountVAT;
-        public decimal DiscountVAT { get { return _discountVAT; } set { _discountVAT = value; OnPropertyChanged(nameof(DiscountVAT)); } }
+        public decimal DiscountVAT { get => _discountVAT; set => Set(ref _discountVAT, value); }
         private bool _isCreditNoteEnabled;
-        public bool IsCreditNoteEnabled { get { return _isCreditNoteEnabled; } set { _isCreditNoteEnabled = value; OnPropertyChanged(nameof(IsCreditNoteEnabled)); } }
+        public bool IsCreditNoteEnabled { get => _isCreditNoteEnabled; set => Set(ref _isCreditNoteEnabled, value); }
         private bool _isCreditNoteReasonVisible;
-        public bool IsCreditNoteReasonVisible { get { return _isCreditNoteReasonVisible; } set { _isCreditNoteReasonVisible = value; OnPropertyChanged(nameof(IsCreditNoteReasonVisible)); } }
+        public bool IsCreditNoteReasonVisible { get => _isCreditNoteReasonVisible; set => Set(ref _isCreditNoteReasonVisible, value); }
         private string _receiptsHelper;
-        public string ReceiptsHelper { get { return _receiptsHelper; } set { _receiptsHelper = value; OnPropertyChanged(nameof(ReceiptsHelper)); } }
+        public string ReceiptsHelper { get => _receiptsHelper; set => Set(ref _receiptsHelper, value); }
         private bool _pL_VoucherIntegrationDisabled;
-        public bool PL_VoucherIntegrationDisabled { get { return _pL_VoucherIntegrationDisabled; } set { _pL_VoucherIntegrationDisabled = value; OnPropertyChanged(nameof(PL_VoucherIntegrationDisabled)); } }
+        public bool PL_VoucherIntegrationDisabled { get => _pL_VoucherIntegrationDisabled; set => Set(ref _pL_VoucherIntegrationDisabled, value); }
         private string _gLHelper;
-        public string GLHelper { get { return _gLHelper; } set { _gLHelper = value; OnPropertyChanged(nameof(GLHelper)); } }
+        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
         private string _serialNumberAdjusts;
-        public string SerialNumberAdjusts { get { return _serialNumberAdjusts; } set { _serialNumberAdjusts = value; OnPropertyChanged(nameof(SerialNumberAdjusts)); } }
+        public string SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
         private bool _isSoToInvoice;
-        public bool IsSoToInvoice { get { return _isSoToInvoice; } set { _isSoToInvoice = value; OnPropertyChanged(nameof(IsSoToInvoice)); } }
+        public bool IsSoToInvoice { get => _isSoToInvoice; set => Set(ref _isSoToInvoice, value); }
         private string _existingSoNumber;
-        public string ExistingSoNumber { get { return _existingSoNumber; } set { _existingSoNumber = value; OnPropertyChanged(nameof(ExistingSoNumber)); } }
+        public string ExistingSoNumber { get => _existingSoNumber; set => Set(ref _existingSoNumber, value); }
         private bool _isMaintainCenters;
-        public bool IsMaintainCenters { get { return _isMaintainCenters; } set { _isMaintainCenters = value; OnPropertyChanged(nameof(IsMaintainCenters)); } }
+        public bool IsMaintainCenters { get => _isMaintainCenters; set => Set(ref _isMaintainCenters, value); }
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private long _nextProcessJobNumber;
-        public long NextProcessJobNumber { get { return _nextProcessJobNumber; } set { _nextProcessJobNumber = value; OnPropertyChanged(nameof(NextProcessJobNumber)); } }
+        public long NextProcessJobNumber { get => _nextProcessJobNumber; set => Set(ref _nextProcessJobNumber, value); }
         private string _processJobNumber;
-        public string ProcessJobNumber { get { return _processJobNumber; } set { _processJobNumber = value; OnPropertyChanged(nameof(ProcessJobNumber)); } }
+        public string ProcessJobNumber { get => _processJobNumber; set => Set(ref _processJobNumber, value); }
         private string _pJBNumber;
-        public string PJBNumber { get { return _pJBNumber; } set { _pJBNumber = value; OnPropertyChanged(nameof(PJBNumber)); } }
+        public string PJBNumber { get => _pJBNumber; set => Set(ref _pJBNumber, value); }
         private bool _isRepairChecked;
-        public bool IsRepairChecked { get { return _isRepairChecked; } set { _isRepairChecked = value; OnPropertyChanged(nameof(IsRepairChecked)); } }
+        public bool IsRepairChecked { get => _isRepairChecked; set => Set(ref _isRepairChecked, value); }
         private bool _isCustomerChanged;
-        public bool IsCustomerChanged { get { return _isCustomerChanged; } set { _isCustomerChanged = value; OnPropertyChanged(nameof(IsCustomerChanged)); } }
+        public bool IsCustomerChanged { get => _isCustomerChanged; set => Set(ref _isCustomerChanged, value); }
         private string _deliveryLocationSelected;
-        public string DeliveryLocationSelected { get { return _deliveryLocationSelected; } set { _deliveryLocationSelected = value; OnPropertyChanged(nameof(DeliveryLocationSelected)); } }
+        public string DeliveryLocationSelected { get => _deliveryLocationSelected; set => Set(ref _deliveryLocationSelected, value); }
         private bool _isCreditBtnSelected;
-        public bool IsCreditBtnSelected { get { return _isCreditBtnSelected; } set { _isCreditBtnSelected = value; OnPropertyChanged(nameof(IsCreditBtnSelected)); } }
+        public bool IsCreditBtnSelected { get => _isCreditBtnSelected; set => Set(ref _isCreditBtnSelected, value); }
         private string _origDocNumber;
-        public string OrigDocNumber { get { return _origDocNumber; } set { _origDocNumber = value; OnPropertyChanged(nameof(OrigDocNumber)); } }
+        public string OrigDocNumber { get => _origDocNumber; set => Set(ref _origDocNumber, value); }
         private string _provider;
-        public string Provider { get { return _provider; } set { _provider = value; OnPropertyChanged(nameof(Provider)); } }
+        public string Provider { get => _provider; set => Set(ref _provider, value); }
         private string _airInfo;
-        public string AirInfo { get { return _airInfo; } set { _airInfo = value; OnPropertyChanged(nameof(AirInfo)); } }
+        public string AirInfo { get => _airInfo; set => Set(ref _airInfo, value); }
         private bool _isAdjustingInv;
-        public bool IsAdjustingInv { get { return _isAdjustingInv; } set { _isAdjustingInv = value; OnPropertyChanged(nameof(IsAdjustingInv)); } }
+        public bool IsAdjustingInv { get => _isAdjustingInv; set => Set(ref _isAdjustingInv, value); }
         private string _invoiceData;
-        public string InvoiceData { get { return _invoiceData; } set { _invoiceData = value; OnPropertyChanged(nameof(InvoiceData)); } }
+        public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
         private bool _isSplitPmtUsed;
-        public bool IsSplitPmtUsed { get { return _isSplitPmtUsed; } set { _isSplitPmtUsed = value; OnPropertyChanged(nameof(IsSplitPmtUsed)); } }
+        public bool IsSplitPmtUsed { get => _isSplitPmtUsed; set => Set(ref _isSplitPmtUsed, value); }
         private string _accountNumber;
-        public string AccountNumber { get { return _accountNumber; } set { _accountNumber = value; OnPropertyChanged(nameof(AccountNumber)); } }
+        public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private string _glLinkedAccountAR;
-        public string GlLinkedAccountAR { get { return _glLinkedAccountAR; } set { _glLinkedAccountAR = value; OnPropertyChanged(nameof(GlLinkedAccountAR)); } }
+        public string GlLinkedAccountAR { get => _glLinkedAccountAR; set => Set(ref _glLinkedAccountAR, value); }
         private decimal _paymentPlanCashAmount;
-        public decimal PaymentPlanCashAmount { get { return _paymentPlanCashAmount; } set { _paymentPlanCashAmount = value; OnPropertyChanged(nameof(PaymentPlanCashAmount)); } }
+        public decimal PaymentPlanCashAmount { get => _paymentPlanCashAmount; set => Set(ref _paymentPlanCashAmount, value); }
         private string _linkedAcctDoc_Deposits;
-        public string LinkedAcctDoc_Deposits { get { return _linkedAcctDoc_Deposits; } set { _linkedAcctDoc_Deposits = value; OnPropertyChanged(nameof(LinkedAcctDoc_Deposits)); } }
+        public string LinkedAcctDoc_Deposits { get => _linkedAcctDoc_Deposits; set => Set(ref _linkedAcctDoc_Deposits, value); }
         private string _linkedAccountSession_AcctNo;
-        public string LinkedAccountSession_AcctNo { get { return _linkedAccountSession_AcctNo; } set { _linkedAccountSession_AcctNo = value; OnPropertyChanged(nameof(LinkedAccountSession_AcctNo)); } }
+        public string LinkedAccountSession_AcctNo { get => _linkedAccountSession_AcctNo; set => Set(ref _linkedAccountSession_AcctNo, value); }
         private bool _isSoNumberInv;
-        public bool IsSoNumberInv { get { return _isSoNumberInv; } set { _isSoNumberInv = value; OnPropertyChanged(nameof(IsSoNumberInv)); } }
+        public bool IsSoNumberInv { get => _isSoNumberInv; set => Set(ref _isSoNumberInv, value); }
         private bool _isMultipleSOSQ;
-        public bool IsMultipleSOSQ { get { return _isMultipleSOSQ; } set { _isMultipleSOSQ = value; OnPropertyChanged(nameof(IsMultipleSOSQ)); } }
+        public bool IsMultipleSOSQ { get => _isMultipleSOSQ; set => Set(ref _isMultipleSOSQ, value); }
         private string _soNumberInv;
-        public string SoNumberInv { get { return _soNumberInv; } set { _soNumberInv = value; OnPropertyChanged(nameof(SoNumberInv)); } }
+        public string SoNumberInv { get => _soNumberInv; set => Set(ref _soNumberInv, value); }
         private string _selectedPaymentIndex;
-        public string SelectedPaymentIndex { get { return _selectedPaymentIndex; } set { _selectedPaymentIndex = value; OnPropertyChanged(nameof(SelectedPaymentIndex)); } }
+        public string SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
         private ObservableCollection<TenderTypesEntity> _selectedPayment;
-        public ObservableCollection<TenderTypesEntity> SelectedPayment { get { return _selectedPayment; } set { _selectedPayment = value; OnPropertyChanged(nameof(SelectedPayment)); } }
+        public ObservableCollection<TenderTypesEntity> SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
         private bool _isConvertingDA;
-        public bool IsConvertingDA { get { return _isConvertingDA; } set { _isConvertingDA = value; OnPropertyChanged(nameof(IsConvertingDA)); } }
+        public bool IsConvertingDA { get => _isConvertingDA; set => Set(ref _isConvertingDA, value); }
         private bool _isERPAR;
-        public bool IsERPAR { get { return _isERPAR; } set { _isERPAR = value; OnPropertyChanged(nameof(IsERPAR)); } }
+        public bool IsERPAR { get => _isERPAR; set => Set(ref _isERPAR, value); }
         private bool _isActivateERPIntegration;
-        public bool IsActivateERPIntegration { get { return _isActivateERPIntegration; } set { _isActivateERPIntegration = value; OnPropertyChanged(nameof(IsActivateERPIntegration)); } }
+        public bool IsActivateERPIntegration { get => _isActivateERPIntegration; set => Set(ref _isActivateERPIntegration, value); }
         private string _rEName;
-        public string REName { get { return _rEName; } set { _rEName = value; OnPropertyChanged(nameof(REName)); } }
+        public string REName { get => _rEName; set => Set(ref _rEName, value); }
         private string _deleteSOLinesToBeCancelledList;
-        public string DeleteSOLinesToBeCancelledList { get { return _deleteSOLinesToBeCancelledList; } set { _deleteSOLinesToBeCancelledList = value; OnPropertyChanged(nameof(DeleteSOLinesToBeCancelledList)); } }
+        public string DeleteSOLinesToBeCancelledList { get => _deleteSOLinesToBeCancelledList; set => Set(ref _deleteSOLinesToBeCancelledList, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private bool _isMultipleDA;
-        public bool IsMultipleDA { get { return _isMultipleDA; } set { _isMultipleDA = value; OnPropertyChanged(nameof(IsMultipleDA)); } }
+        public bool IsMultipleDA { get => _isMultipleDA; set => Set(ref _isMultipleDA, value); }
         private bool _isProfitCenterAutoAssign;
-        public bool IsProfitCenterAutoAssign { get { return _isProfitCenterAutoAssign; } set { _isProfitCenterAutoAssign = value; OnPropertyChanged(nameof(IsProfitCenterAutoAssign)); } }
+        public bool IsProfitCenterAutoAssign { get => _isProfitCenterAutoAssign; set => Set(ref _isProfitCenterAutoAssign, value); }
         private decimal _orderTotalNonAccountPaymentPlanDeposit;
-        public decimal OrderTotalNonAccountPaymentPlanDeposit { get { return _orderTotalNonAccountPaymentPlanDeposit; } set { _orderTotalNonAccountPaymentPlanDeposit = value; OnPropertyChanged(nameof(OrderTotalNonAccountPaymentPlanDeposit)); } }
+        public decimal OrderTotalNonAccountPaymentPlanDeposit { get => _orderTotalNonAccountPaymentPlanDeposit; set => Set(ref _orderTotalNonAccountPaymentPlanDeposit, value); }
         private string _selectedDepartmentIndex;
-        public string SelectedDepartmentIndex { get { return _selectedDepartmentIndex; } set { _selectedDepartmentIndex = value; OnPropertyChanged(nameof(SelectedDepartmentIndex)); } }
+        public string SelectedDepartmentIndex { get => _selectedDepartmentIndex; set => Set(ref _selectedDepartmentIndex, value); }
         private ObservableCollection<InvExtBinEntity> _listInvBinExtRowid;
-        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get { return _listInvBinExtRowid; } set { _listInvBinExtRowid = value; OnPropertyChanged(nameof(ListInvBinExtRowid)); } }
-        private string _jSONSerilaize;
-        public string JSONSerilaize { get { return _jSONSerilaize; } set { _jSONSerilaize = value; OnPropertyChanged(nameof(JSONSerilaize)); } }
+        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
         private decimal _matrixTotal;
-        public decimal MatrixTotal { get { return _matrixTotal; } set { _matrixTotal = value; OnPropertyChanged(nameof(MatrixTotal)); } }
+        public decimal MatrixTotal { get => _matrixTotal; set => Set(ref _matrixTotal, value); }
         private decimal _subTotalTemp;
-        public decimal SubTotalTemp { get { return _subTotalTemp; } set { _subTotalTemp = value; OnPropertyChanged(nameof(SubTotalTemp)); } }
+        public decimal SubTotalTemp { get => _subTotalTemp; set => Set(ref _subTotalTemp, value); }
         private bool _isApplyDiscount;
-        public bool IsApplyDiscount { get { return _isApplyDiscount; } set { _isApplyDiscount = value; OnPropertyChanged(nameof(IsApplyDiscount)); } }
+        public bool IsApplyDiscount { get => _isApplyDiscount; set => Set(ref _isApplyDiscount, value); }
         private decimal _discountTempPerc;
-        public decimal DiscountTempPerc { get { return _discountTempPerc; } set { _discountTempPerc = value; OnPropertyChanged(nameof(DiscountTempPerc)); } }
+        public decimal DiscountTempPerc { get => _discountTempPerc; set => Set(ref _discountTempPerc, value); }
         private string _recNum;
-        public string RecNum { get { return _recNum; } set { _recNum = value; OnPropertyChanged(nameof(RecNum)); } }
+        public string RecNum { get => _recNum; set => Set(ref _recNum, value); }
         private bool _isDuplicateReceiptNumber;
-        public bool IsDuplicateReceiptNumber { get { return _isDuplicateReceiptNumber; } set { _isDuplicateReceiptNumber = value; OnPropertyChanged(nameof(IsDuplicateReceiptNumber)); } }
+        public bool IsDuplicateReceiptNumber { get => _isDuplicateReceiptNumber; set => Set(ref _isDuplicateReceiptNumber, value); }
         private bool _pL_MulticurrencyEnabled;
-        public bool PL_MulticurrencyEnabled { get { return _pL_MulticurrencyEnabled; } set { _pL_MulticurrencyEnabled = value; OnPropertyChanged(nameof(PL_MulticurrencyEnabled)); } }
+        public bool PL_MulticurrencyEnabled { get => _pL_MulticurrencyEnabled; set => Set(ref _pL_MulticurrencyEnabled, value); }
         private string _currencyCode;
-        public string CurrencyCode { get { return _currencyCode; } set { _currencyCode = value; OnPropertyChanged(nameof(CurrencyCode)); } }
+        public string CurrencyCode { get => _currencyCode; set => Set(ref _currencyCode, value); }
         private string _vATNoText;
-        public string VATNoText { get { return _vATNoText; } set { _vATNoText = value; OnPropertyChanged(nameof(VATNoText)); } }
+        public string VATNoText { get => _vATNoText; set => Set(ref _vATNoText, value); }
         private decimal _paymentAccount;
-        public decimal PaymentAccount { get { return _paymentAccount; } set { _paymentAccount = value; OnPropertyChanged(nameof(PaymentAccount)); } }
+        public decimal PaymentAccount { get => _paymentAccount; set => Set(ref _paymentAccount, value); }
         private string _fEFTPaymentList;
-        public string FEFTPaymentList { get { return _fEFTPaymentList; } set { _fEFTPaymentList = value; OnPropertyChanged(nameof(FEFTPaymentList)); } }
+        public string FEFTPaymentList { get => _fEFTPaymentList; set => Set(ref _fEFTPaymentList, value); }
         private bool _isPODRequired;
-        public bool IsPODRequired { get { return _isPODRequired; } set { _isPODRequired = value; OnPropertyChanged(nameof(IsPODRequired)); } }
+        public bool IsPODRequired { get => _isPODRequired; set => Set(ref _isPODRequired, value); }
         private string _pODGuid;
-        public string PODGuid { get { return _pODGuid; } set { _pODGuid = value; OnPropertyChanged(nameof(PODGuid)); } }
+        public string PODGuid { get => _pODGuid; set => Set(ref _pODGuid, value); }
         private long _nextWQuoteNumber;
-        public long NextWQuoteNumber { get { return _nextWQuoteNumber; } set { _nextWQuoteNumber = value; OnPropertyChanged(nameof(NextWQuoteNumber)); } }
+        public long NextWQuoteNumber { get => _nextWQuoteNumber; set => Set(ref _nextWQuoteNumber, value); }
         private string _wQuoteNumber;
-        public string WQuoteNumber { get { return _wQuoteNumber; } set { _wQuoteNumber = value; OnPropertyChanged(nameof(WQuoteNumber)); } }
+        public string WQuoteNumber { get => _wQuoteNumber; set => Set(ref _wQuoteNumber, value); }
         private string _wQNumber;
-        public string WQNumber { get { return _wQNumber; } set { _wQNumber = value; OnPropertyChanged(nameof(WQNumber)); } }
+        public string WQNumber { get => _wQNumber; set => Set(ref _wQNumber, value); }
         private long _nextInvoiceJobNumber;
-        public long NextInvoiceJobNumber { get { return _nextInvoiceJobNumber; } set { _nextInvoiceJobNumber = value; OnPropertyChanged(nameof(NextInvoiceJobNumber)); } }
+        public long NextInvoiceJobNumber { get => _nextInvoiceJobNumber; set => Set(ref _nextInvoiceJobNumber, value); }
         private string _invoiceJobNumber;
-        public string InvoiceJobNumber { get { return _invoiceJobNumber; } set { _invoiceJobNumber = value; OnPropertyChanged(nameof(InvoiceJobNumber)); } }
+        public string InvoiceJobNumber { get => _invoiceJobNumber; set => Set(ref _invoiceJobNumber, value); }
         private string _iJBNumber;
-        public string IJBNumber { get { return _iJBNumber; } set { _iJBNumber = value; OnPropertyChanged(nameof(IJBNumber)); } }
+        public string IJBNumber { get => _iJBNumber; set => Set(ref _iJBNumber, value); }
         private bool _isAllowReceiptOnSalesOrder;
-        public bool IsAllowReceiptOnSalesOrder { get { return _isAllowReceiptOnSalesOrder; } set { _isAllowReceiptOnSalesOrder = value; OnPropertyChanged(nameof(IsAllowReceiptOnSalesOrder)); } }
+        public bool IsAllowReceiptOnSalesOrder { get => _isAllowReceiptOnSalesOrder; set => Set(ref _isAllowReceiptOnSalesOrder, value); }
         private bool _isQuoteToSo;
-        public bool IsQuoteToSo { get { return _isQuoteToSo; } set { _isQuoteToSo = value; OnPropertyChanged(nameof(IsQuoteToSo)); } }
+        public bool IsQuoteToSo { get => _isQuoteToSo; set => Set(ref _isQuoteToSo, value); }
         private string _oldCustomerName;
-        public string OldCustomerName { get { return _oldCustomerName; } set { _oldCustomerName = value; OnPropertyChanged(nameof(OldCustomerName)); } }
+        public string OldCustomerName { get => _oldCustomerName; set => Set(ref _oldCustomerName, value); }
         private bool _isSalesOrder;
-        public bool IsSalesOrder { get { return _isSalesOrder; } set { _isSalesOrder = value; OnPropertyChanged(nameof(IsSalesOrder)); } }
+        public bool IsSalesOrder { get => _isSalesOrder; set => Set(ref _isSalesOrder, value); }
         private string _eDI;
-        public string EDI { get { return _eDI; } set { _eDI = value; OnPropertyChanged(nameof(EDI)); } }
+        public string EDI { get => _eDI; set => Set(ref _eDI, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private string _linkedAcctDoc_CurrencyExchange;
-        public string LinkedAcctDoc_CurrencyExchange { get { return _linkedAcctDoc_CurrencyExchange; } set { _linkedAcctDoc_CurrencyExchange = value; OnPropertyChanged(nameof(LinkedAcctDoc_CurrencyExchange)); } }
+        public string LinkedAcctDoc_CurrencyExchange { get => _linkedAcctDoc_CurrencyExchange; set => Set(ref _linkedAcctDoc_CurrencyExchange, value); }
         private string _linkedAcctDoc_CurrentEarnings;
-        public string LinkedAcctDoc_CurrentEarnings { get { return _linkedAcctDoc_CurrentEarnings; } set { _linkedAcctDoc_CurrentEarnings = value; OnPropertyChanged(nameof(LinkedAcctDoc_CurrentEarnings)); } }
+        public string LinkedAcctDoc_CurrentEarnings { get => _linkedAcctDoc_CurrentEarnings; set => Set(ref _linkedAcctDoc_CurrentEarnings, value); }
         private string _linkedAcctDoc_DeliveryAdvice;
-        public string LinkedAcctDoc_DeliveryAdvice { get { return _linkedAcctDoc_DeliveryAdvice; } set { _linkedAcctDoc_DeliveryAdvice = value; OnPropertyChanged(nameof(LinkedAcctDoc_DeliveryAdvice)); } }
+        public string LinkedAcctDoc_DeliveryAdvice { get => _linkedAcctDoc_DeliveryAdvice; set => Set(ref _linkedAcctDoc_DeliveryAdvice, value); }
         private string _backOrderReasonCode;
-        public string BackOrderReasonCode { get { return _backOrderReasonCode; } set { _backOrderReasonCode = value; OnPropertyChanged(nameof(BackOrderReasonCode)); } }
+        public string BackOrderReasonCode { get => _backOrderReasonCode; set => Set(ref _backOrderReasonCode, value); }
         private bool _isPartialBackordersAllowed;
-        public bool IsPartialBackordersAllowed { get { return _isPartialBackordersAllowed; } set { _isPartialBackordersAllowed = value; OnPropertyChanged(nameof(IsPartialBackordersAllowed)); } }
+        public bool IsPartialBackordersAllowed { get => _isPartialBackordersAllowed; set => Set(ref _isPartialBackordersAllowed, value); }
         private string _sOClear;
-        public string SOClear { get { return _sOClear; } set { _sOClear = value; OnPropertyChanged(nameof(SOClear)); } }
+        public string SOClear { get => _sOClear; set => Set(ref _sOClear, value); }
         private bool _isDTLinesChanged;
-        public bool IsDTLinesChanged { get { return _isDTLinesChanged; } set { _isDTLinesChanged = value; OnPropertyChanged(nameof(IsDTLinesChanged)); } }
+        public bool IsDTLinesChanged { get => _isDTLinesChanged; set => Set(ref _isDTLinesChanged, value); }
         private int _centersRemoved;
-        public int CentersRemoved { get { return _centersRemoved; } set { _centersRemoved = value; OnPropertyChanged(nameof(CentersRemoved)); } }
+        public int CentersRemoved { get => _centersRemoved; set => Set(ref _centersRemoved, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private string _pL_POSDrawerName;
-        public string PL_POSDrawerName { get { return _pL_POSDrawerName; } set { _pL_POSDrawerName = value; OnPropertyChanged(nameof(PL_POSDrawerName)); } }
+        public string PL_POSDrawerName { get => _pL_POSDrawerName; set => Set(ref _pL_POSDrawerName, value); }
         private bool _isReference;
-        public bool IsReference { get { return _isReference; } set { _isReference = value; OnPropertyChanged(nameof(IsReference)); } }
+        public bool IsReference { get => _isReference; set => Set(ref _isReference, value); }
         private decimal _payScrnAmount;
-        public decimal PayScrnAmount { get { return _payScrnAmount; } set { _payScrnAmount = value; OnPropertyChanged(nameof(PayScrnAmount)); } }
+        public decimal PayScrnAmount { get => _payScrnAmount; set => Set(ref _payScrnAmount, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private int _pL_POSClearAcctDepartment;
-        public int PL_POSClearAcctDepartment { get { return _pL_POSClearAcctDepartment; } set { _pL_POSClearAcctDepartment = value; OnPropertyChanged(nameof(PL_POSClearAcctDepartment)); } }
+        public int PL_POSClearAcctDepartment { get => _pL_POSClearAcctDepartment; set => Set(ref _pL_POSClearAcctDepartment, value); }
         private ObservableCollection<InvBOMEntity> _listBOM;
-        public ObservableCollection<InvBOMEntity> ListBOM { get { return _listBOM; } set { _listBOM = value; OnPropertyChanged(nameof(ListBOM)); } }
+        public ObservableCollection<InvBOMEntity> ListBOM { get => _listBOM; set => Set(ref _listBOM, value); }
         private decimal _savingOnCashOnTender;
-        public decimal SavingOnCashOnTender { get { return _savingOnCashOnTender; } set { _savingOnCashOnTender = value; OnPropertyChanged(nameof(SavingOnCashOnTender)); } }
+        public decimal SavingOnCashOnTender { get => _savingOnCashOnTender; set => Set(ref _savingOnCashOnTender, value); }
         private long _nextRequisitionNumber;
-        public long NextRequisitionNumber { get { return _nextRequisitionNumber; } set { _nextRequisitionNumber = value; OnPropertyChanged(nameof(NextRequisitionNumber)); } }
+        public long NextRequisitionNumber { get => _nextRequisitionNumber; set => Set(ref _nextRequisitionNumber, value); }
         private string _requisitionNumber;
-        public string RequisitionNumber { get { return _requisitionNumber; } set { _requisitionNumber = value; OnPropertyChanged(nameof(RequisitionNumber)); } }
+        public string RequisitionNumber { get => _requisitionNumber; set => Set(ref _requisitionNumber, value); }
         private long _iRNumber;
-        public long IRNumber { get { return _iRNumber; } set { _iRNumber = value; OnPropertyChanged(nameof(IRNumber)); } }
+        public long IRNumber { get => _iRNumber; set => Set(ref _iRNumber, value); }
         private int _revisionNumber;
-        public int RevisionNumber { get { return _revisionNumber; } set { _revisionNumber = value; OnPropertyChanged(nameof(RevisionNumber)); } }
+        public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
         private Guid _orderDocGUID;
-        public Guid OrderDocGUID { get { return _orderDocGUID; } set { _orderDocGUID = value; OnPropertyChanged(nameof(OrderDocGUID)); } }
+        public Guid OrderDocGUID { get => _orderDocGUID; set => Set(ref _orderDocGUID, value); }
         private string _receiptsHelpers;
-        public string ReceiptsHelpers { get { return _receiptsHelpers; } set { _receiptsHelpers = value; OnPropertyChanged(nameof(ReceiptsHelpers)); } }
+        public string ReceiptsHelpers { get => _receiptsHelpers; set => Set(ref _receiptsHelpers, value); }
         private string _cNReason;
-        public string CNReason { get { return _cNReason; } set { _cNReason = value; OnPropertyChanged(nameof(CNReason)); } }
+        public string CNReason { get => _cNReason; set => Set(ref _cNReason, value); }
         private string _autoInv;
-        public string AutoInv { get { return _autoInv; } set { _autoInv = value; OnPropertyChanged(nameof(AutoInv)); } }
+        public string AutoInv { get => _autoInv; set => Set(ref _autoInv, value); }
         private bool _isLBToInvoice;
-        public bool IsLBToInvoice { get { return _isLBToInvoice; } set { _isLBToInvoice = value; OnPropertyChanged(nameof(IsLBToInvoice)); } }
+        public bool IsLBToInvoice { get => _isLBToInvoice; set => Set(ref _isLBToInvoice, value); }
         private string _customerDefaultTenderType;
-        public string CustomerDefaultTenderType { get { return _customerDefaultTenderType; } set { _customerDefaultTenderType = value; OnPropertyChanged(nameof(CustomerDefaultTenderType)); } }
+        public string CustomerDefaultTenderType { get => _customerDefaultTenderType; set => Set(ref _customerDefaultTenderType, value); }
         private EFDInvoiceEntity _eFDInvoiceEntity;
-        public EFDInvoiceEntity EFDInvoiceEntity { get { return _eFDInvoiceEntity; } set { _eFDInvoiceEntity = value; OnPropertyChanged(nameof(EFDInvoiceEntity)); } }
+        public EFDInvoiceEntity EFDInvoiceEntity { get => _eFDInvoiceEntity; set => Set(ref _eFDInvoiceEntity, value); }
         private string _lPO;
-        public string LPO { get { return _lPO; } set { _lPO = value; OnPropertyChanged(nameof(LPO)); } }
+        public string LPO { get => _lPO; set => Set(ref _lPO, value); }
         private long _nextSINumber;
-        public long NextSINumber { get { return _nextSINumber; } set { _nextSINumber = value; OnPropertyChanged(nameof(NextSINumber)); } }
+        public long NextSINumber { get => _nextSINumber; set => Set(ref _nextSINumber, value); }
         private string _serviceableItem;
-        public string ServiceableItem { get { return _serviceableItem; } set { _serviceableItem = value; OnPropertyChanged(nameof(ServiceableItem)); } }
+        public string ServiceableItem { get => _serviceableItem; set => Set(ref _serviceableItem, value); }
         private string _sINumber;
-        public string SINumber { get { return _sINumber; } set { _sINumber = value; OnPropertyChanged(nameof(SINumber)); } }
+        public string SINumber { get => _sINumber; set => Set(ref _sINumber, value); }
         private string _selectedCurrencyCode;
-        public string SelectedCurrencyCode { get { return _selectedCurrencyCode; } set { _selectedCurrencyCode = value; OnPropertyChanged(nameof(SelectedCurrencyCode)); } }
+        public string SelectedCurrencyCode { get => _selectedCurrencyCode; set => Set(ref _selectedCurrencyCode, value); }
         private string _selectedTermsCombo;
-        public string SelectedTermsCombo { get { return _selectedTermsCombo; } set { _selectedTermsCombo = value; OnPropertyChanged(nameof(SelectedTermsCombo)); } }
+        public string SelectedTermsCombo { get => _selectedTermsCombo; set => Set(ref _selectedTermsCombo, value); }
         private decimal _totalCost;
-        public decimal TotalCost { get { return _totalCost; } set { _totalCost = value; OnPropertyChanged(nameof(TotalCost)); } }
+        public decimal TotalCost { get => _totalCost; set => Set(ref _totalCost, value); }
         private decimal _totalMarkup;
-        public decimal TotalMarkup { get { return _totalMarkup; } set { _totalMarkup = value; OnPropertyChanged(nameof(TotalMarkup)); } }
+        public decimal TotalMarkup { get => _totalMarkup; set => Set(ref _totalMarkup, value); }
         private bool _aRFHQCanApprove;
-        public bool ARFHQCanApprove { get { return _aRFHQCanApprove; } set { _aRFHQCanApprove = value; OnPropertyChanged(nameof(ARFHQCanApprove)); } }
+        public bool ARFHQCanApprove { get => _aRFHQCanApprove; set => Set(ref _aRFHQCanApprove, value); }
         private bool _isRequiredApproval;
-        public bool IsRequiredApproval { get { return _isRequiredApproval; } set { _isRequiredApproval = value; OnPropertyChanged(nameof(IsRequiredApproval)); } }
+        public bool IsRequiredApproval { get => _isRequiredApproval; set => Set(ref _isRequiredApproval, value); }
         private bool _isQuoteApproved;
-        public bool IsQuoteApproved { get { return _isQuoteApproved; } set { _isQuoteApproved = value; OnPropertyChanged(nameof(IsQuoteApproved)); } }
+        public bool IsQuoteApproved { get => _isQuoteApproved; set => Set(ref _isQuoteApproved, value); }
         private string _selectedDeliveryLocation;
-        public string SelectedDeliveryLocation { get { return _selectedDeliveryLocation; } set { _selectedDeliveryLocation = value; OnPropertyChanged(nameof(SelectedDeliveryLocation)); } }
+        public string SelectedDeliveryLocation { get => _selectedDeliveryLocation; set => Set(ref _selectedDeliveryLocation, value); }
         private long _nextQuoteSystemNumber;
-        public long NextQuoteSystemNumber { get { return _nextQuoteSystemNumber; } set { _nextQuoteSystemNumber = value; OnPropertyChanged(nameof(NextQuoteSystemNumber)); } }
+        public long NextQuoteSystemNumber { get => _nextQuoteSystemNumber; set => Set(ref _nextQuoteSystemNumber, value); }
         private string _quSysNumber;
-        public string QuSysNumber { get { return _quSysNumber; } set { _quSysNumber = value; OnPropertyChanged(nameof(QuSysNumber)); } }
+        public string QuSysNumber { get => _quSysNumber; set => Set(ref _quSysNumber, value); }
         private ObservableCollection<FreehandQuotesEntity> _freehandEntites;
-        public ObservableCollection<FreehandQuotesEntity> FreehandEntites { get { return _freehandEntites; } set { _freehandEntites = value; OnPropertyChanged(nameof(FreehandEntites)); } }
+        public ObservableCollection<FreehandQuotesEntity> FreehandEntites { get => _freehandEntites; set => Set(ref _freehandEntites, value); }
         private List<string> _departmentList;
-        public List<string> DepartmentList { get { return _departmentList; } set { _departmentList = value; OnPropertyChanged(nameof(DepartmentList)); } }
+        public List<string> DepartmentList { get => _departmentList; set => Set(ref _departmentList, value); }
         private decimal _totalMarginPercentage;
-        public decimal TotalMarginPercentage { get { return _totalMarginPercentage; } set { _totalMarginPercentage = value; OnPropertyChanged(nameof(TotalMarginPercentage)); } }
+        public decimal TotalMarginPercentage { get => _totalMarginPercentage; set => Set(ref _totalMarginPercentage, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _customerExemptions;
-        public string CustomerExemptions { get { return _customerExemptions; } set { _customerExemptions = value; OnPropertyChanged(nameof(CustomerExemptions)); } }
+        public string CustomerExemptions { get => _customerExemptions; set => Set(ref _customerExemptions, value); }
         private string _recordTag;
-        public string RecordTag { get { return _recordTag; } set { _recordTag = value; OnPropertyChanged(nameof(RecordTag)); } }
+        public string RecordTag { get => _recordTag; set => Set(ref _recordTag, value); }
         private decimal _matrixVAT;
-        public decimal MatrixVAT { get { return _matrixVAT; } set { _matrixVAT = value; OnPropertyChanged(nameof(MatrixVAT)); } }
+        public decimal MatrixVAT { get => _matrixVAT; set => Set(ref _matrixVAT, value); }
         private decimal _vatTemp;
-        public decimal VatTemp { get { return _vatTemp; } set { _vatTemp = value; OnPropertyChanged(nameof(VatTemp)); } }
+        public decimal VatTemp { get => _vatTemp; set => Set(ref _vatTemp, value); }
         private string _nextDocNumberReceipts;
-        public string NextDocNumberReceipts { get { return _nextDocNumberReceipts; } set { _nextDocNumberReceipts = value; OnPropertyChanged(nameof(NextDocNumberReceipts)); } }
+        public string NextDocNumberReceipts { get => _nextDocNumberReceipts; set => Set(ref _nextDocNumberReceipts, value); }
         private string _nextDocNumberReceipts1;
-        public string NextDocNumberReceipts1 { get { return _nextDocNumberReceipts1; } set { _nextDocNumberReceipts1 = value; OnPropertyChanged(nameof(NextDocNumberReceipts1)); } }
+        public string NextDocNumberReceipts1 { get => _nextDocNumberReceipts1; set => Set(ref _nextDocNumberReceipts1, value); }
         private string _returnInvoiceNo;
-        public string ReturnInvoiceNo { get { return _returnInvoiceNo; } set { _returnInvoiceNo = value; OnPropertyChanged(nameof(ReturnInvoiceNo)); } }
+        public string ReturnInvoiceNo { get => _returnInvoiceNo; set => Set(ref _returnInvoiceNo, value); }
         private bool _isWorkshop;
-        public bool IsWorkshop { get { return _isWorkshop; } set { _isWorkshop = value; OnPropertyChanged(nameof(IsWorkshop)); } }
+        public bool IsWorkshop { get => _isWorkshop; set => Set(ref _isWorkshop, value); }
         private string _selectedDocDepartment;
-        public string SelectedDocDepartment { get { return _selectedDocDepartment; } set { _selectedDocDepartment = value; OnPropertyChanged(nameof(SelectedDocDepartment)); } }
+        public string SelectedDocDepartment { get => _selectedDocDepartment; set => Set(ref _selectedDocDepartment, value); }
         private decimal _vATForeign;
-        public decimal VATForeign { get { return _vATForeign; } set { _vATForeign = value; OnPropertyChanged(nameof(VATForeign)); } }
+        public decimal VATForeign { get => _vATForeign; set => Set(ref _vATForeign, value); }
     }
 
     public partial class SalesItemImportEntity : BaseEntity
     {
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _isMatched;
-        public bool IsMatched { get { return _isMatched; } set { _isMatched = value; OnPropertyChanged(nameof(IsMatched)); } }
+        public bool IsMatched { get => _isMatched; set => Set(ref _isMatched, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
     }
 
     public partial class SalesOrderEDICustomerEntity : BaseEntity
     {
         private string _gLN;
-        public string GLN { get { return _gLN; } set { _gLN = value; OnPropertyChanged(nameof(GLN)); } }
+        public string GLN { get => _gLN; set => Set(ref _gLN, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 
     public partial class SalesOrderEDIEntity : BaseEntity
     {
         private string _eDI;
-        public string EDI { get { return _eDI; } set { _eDI = value; OnPropertyChanged(nameof(EDI)); } }
+        public string EDI { get => _eDI; set => Set(ref _eDI, value); }
         private string _fTPAddress;
-        public string FTPAddress { get { return _fTPAddress; } set { _fTPAddress = value; OnPropertyChanged(nameof(FTPAddress)); } }
+        public string FTPAddress { get => _fTPAddress; set => Set(ref _fTPAddress, value); }
         private string _fTPUser;
-        public string FTPUser { get { return _fTPUser; } set { _fTPUser = value; OnPropertyChanged(nameof(FTPUser)); } }
+        public string FTPUser { get => _fTPUser; set => Set(ref _fTPUser, value); }
         private string _fTPPassword;
-        public string FTPPassword { get { return _fTPPassword; } set { _fTPPassword = value; OnPropertyChanged(nameof(FTPPassword)); } }
+        public string FTPPassword { get => _fTPPassword; set => Set(ref _fTPPassword, value); }
         private string _eDIDescription;
-        public string EDIDescription { get { return _eDIDescription; } set { _eDIDescription = value; OnPropertyChanged(nameof(EDIDescription)); } }
+        public string EDIDescription { get => _eDIDescription; set => Set(ref _eDIDescription, value); }
         private string _gLN;
-        public string GLN { get { return _gLN; } set { _gLN = value; OnPropertyChanged(nameof(GLN)); } }
+        public string GLN { get => _gLN; set => Set(ref _gLN, value); }
         private ObservableCollection<string> _eDISwitch;
-        public ObservableCollection<string> EDISwitch { get { return _eDISwitch; } set { _eDISwitch = value; OnPropertyChanged(nameof(EDISwitch)); } }
+        public ObservableCollection<string> EDISwitch { get => _eDISwitch; set => Set(ref _eDISwitch, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
     }
 
     public partial class SalesOrderEDIOrdersEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _customerGLN;
-        public string CustomerGLN { get { return _customerGLN; } set { _customerGLN = value; OnPropertyChanged(nameof(CustomerGLN)); } }
+        public string CustomerGLN { get => _customerGLN; set => Set(ref _customerGLN, value); }
         private string _storeGLN;
-        public string StoreGLN { get { return _storeGLN; } set { _storeGLN = value; OnPropertyChanged(nameof(StoreGLN)); } }
+        public string StoreGLN { get => _storeGLN; set => Set(ref _storeGLN, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
     }
 
     public partial class SalesOrderReasonEntity : BaseEntity
     {
         private string _sOReasonCode;
-        public string SOReasonCode { get { return _sOReasonCode; } set { _sOReasonCode = value; OnPropertyChanged(nameof(SOReasonCode)); } }
+        public string SOReasonCode { get => _sOReasonCode; set => Set(ref _sOReasonCode, value); }
         private string _sOReasonDesc;
-        public string SOReasonDesc { get { return _sOReasonDesc; } set { _sOReasonDesc = value; OnPropertyChanged(nameof(SOReasonDesc)); } }
+        public string SOReasonDesc { get => _sOReasonDesc; set => Set(ref _sOReasonDesc, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class SalesPersonEntity : BaseEntity
     {
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private decimal _yTDSales;
-        public decimal YTDSales { get { return _yTDSales; } set { _yTDSales = value; OnPropertyChanged(nameof(YTDSales)); } }
+        public decimal YTDSales { get => _yTDSales; set => Set(ref _yTDSales, value); }
         private bool _isWorkshopTechnician;
-        public bool IsWorkshopTechnician { get { return _isWorkshopTechnician; } set { _isWorkshopTechnician = value; OnPropertyChanged(nameof(IsWorkshopTechnician)); } }
+        public bool IsWorkshopTechnician { get => _isWorkshopTechnician; set => Set(ref _isWorkshopTechnician, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private byte[] _picture;
-        public byte[] Picture { get { return _picture; } set { _picture = value; OnPropertyChanged(nameof(Picture)); } }
+        public byte[] Picture { get => _picture; set => Set(ref _picture, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _phone;
-        public string Phone { get { return _phone; } set { _phone = value; OnPropertyChanged(nameof(Phone)); } }
+        public string Phone { get => _phone; set => Set(ref _phone, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private string _fax;
-        public string Fax { get { return _fax; } set { _fax = value; OnPropertyChanged(nameof(Fax)); } }
+        public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _facebook;
-        public string Facebook { get { return _facebook; } set { _facebook = value; OnPropertyChanged(nameof(Facebook)); } }
+        public string Facebook { get => _facebook; set => Set(ref _facebook, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private string _skype;
-        public string Skype { get { return _skype; } set { _skype = value; OnPropertyChanged(nameof(Skype)); } }
+        public string Skype { get => _skype; set => Set(ref _skype, value); }
         private string _linkedIn;
-        public string LinkedIn { get { return _linkedIn; } set { _linkedIn = value; OnPropertyChanged(nameof(LinkedIn)); } }
+        public string LinkedIn { get => _linkedIn; set => Set(ref _linkedIn, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private DateTime _since;
-        public DateTime Since { get { return _since; } set { _since = value; OnPropertyChanged(nameof(Since)); } }
+        public DateTime Since { get => _since; set => Set(ref _since, value); }
         private bool _isGrossProfit;
-        public bool IsGrossProfit { get { return _isGrossProfit; } set { _isGrossProfit = value; OnPropertyChanged(nameof(IsGrossProfit)); } }
+        public bool IsGrossProfit { get => _isGrossProfit; set => Set(ref _isGrossProfit, value); }
         private bool _isPaidInvoices;
-        public bool IsPaidInvoices { get { return _isPaidInvoices; } set { _isPaidInvoices = value; OnPropertyChanged(nameof(IsPaidInvoices)); } }
+        public bool IsPaidInvoices { get => _isPaidInvoices; set => Set(ref _isPaidInvoices, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _yTDSalesFormatToCurrency;
-        public string YTDSalesFormatToCurrency { get { return _yTDSalesFormatToCurrency; } set { _yTDSalesFormatToCurrency = value; OnPropertyChanged(nameof(YTDSalesFormatToCurrency)); } }
+        public string YTDSalesFormatToCurrency { get => _yTDSalesFormatToCurrency; set => Set(ref _yTDSalesFormatToCurrency, value); }
         private DateTime _updated;
-        public DateTime Updated { get { return _updated; } set { _updated = value; OnPropertyChanged(nameof(Updated)); } }
+        public DateTime Updated { get => _updated; set => Set(ref _updated, value); }
         private string _oldSalesName;
-        public string OldSalesName { get { return _oldSalesName; } set { _oldSalesName = value; OnPropertyChanged(nameof(OldSalesName)); } }
+        public string OldSalesName { get => _oldSalesName; set => Set(ref _oldSalesName, value); }
         private string _countryCode;
-        public string CountryCode { get { return _countryCode; } set { _countryCode = value; OnPropertyChanged(nameof(CountryCode)); } }
+        public string CountryCode { get => _countryCode; set => Set(ref _countryCode, value); }
     }
 
     public partial class SalesPersonsCommissionEntity : BaseEntity
     {
         private Guid _uID;
-        public Guid UID { get { return _uID; } set { _uID = value; OnPropertyChanged(nameof(UID)); } }
+        public Guid UID { get => _uID; set => Set(ref _uID, value); }
         private int _count;
-        public int Count { get { return _count; } set { _count = value; OnPropertyChanged(nameof(Count)); } }
+        public int Count { get => _count; set => Set(ref _count, value); }
         private string _valueFrom;
-        public string ValueFrom { get { return _valueFrom; } set { _valueFrom = value; OnPropertyChanged(nameof(ValueFrom)); } }
+        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
         private string _valueTo;
-        public string ValueTo { get { return _valueTo; } set { _valueTo = value; OnPropertyChanged(nameof(ValueTo)); } }
+        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _oldValueFrom;
-        public string OldValueFrom { get { return _oldValueFrom; } set { _oldValueFrom = value; OnPropertyChanged(nameof(OldValueFrom)); } }
+        public string OldValueFrom { get => _oldValueFrom; set => Set(ref _oldValueFrom, value); }
         private string _oldValueTo;
-        public string OldValueTo { get { return _oldValueTo; } set { _oldValueTo = value; OnPropertyChanged(nameof(OldValueTo)); } }
+        public string OldValueTo { get => _oldValueTo; set => Set(ref _oldValueTo, value); }
     }
 
     public partial class SalesPersonsTEntity : BaseEntity
     {
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private string _salesPersonDesc;
-        public string SalesPersonDesc { get { return _salesPersonDesc; } set { _salesPersonDesc = value; OnPropertyChanged(nameof(SalesPersonDesc)); } }
+        public string SalesPersonDesc { get => _salesPersonDesc; set => Set(ref _salesPersonDesc, value); }
     }
 
     public partial class SalesREBulkPartialEntity : BaseEntity
     {
         private string _salesREDTData;
-        public string SalesREDTData { get { return _salesREDTData; } set { _salesREDTData = value; OnPropertyChanged(nameof(SalesREDTData)); } }
+        public string SalesREDTData { get => _salesREDTData; set => Set(ref _salesREDTData, value); }
         private string _salesREData;
-        public string SalesREData { get { return _salesREData; } set { _salesREData = value; OnPropertyChanged(nameof(SalesREData)); } }
+        public string SalesREData { get => _salesREData; set => Set(ref _salesREData, value); }
         private string _accountData;
-        public string AccountData { get { return _accountData; } set { _accountData = value; OnPropertyChanged(nameof(AccountData)); } }
+        public string AccountData { get => _accountData; set => Set(ref _accountData, value); }
         private string _invImageData;
-        public string InvImageData { get { return _invImageData; } set { _invImageData = value; OnPropertyChanged(nameof(InvImageData)); } }
+        public string InvImageData { get => _invImageData; set => Set(ref _invImageData, value); }
         private string _dimensionData;
-        public string DimensionData { get { return _dimensionData; } set { _dimensionData = value; OnPropertyChanged(nameof(DimensionData)); } }
+        public string DimensionData { get => _dimensionData; set => Set(ref _dimensionData, value); }
         private string _invData;
-        public string InvData { get { return _invData; } set { _invData = value; OnPropertyChanged(nameof(InvData)); } }
+        public string InvData { get => _invData; set => Set(ref _invData, value); }
         private string _invExData;
-        public string InvExData { get { return _invExData; } set { _invExData = value; OnPropertyChanged(nameof(InvExData)); } }
+        public string InvExData { get => _invExData; set => Set(ref _invExData, value); }
     }
 
     public partial class SalesREDTCustomEntity : BaseEntity
     {
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private byte _imgTaxObj;
-        public byte imgTaxObj { get { return _imgTaxObj; } set { _imgTaxObj = value; OnPropertyChanged(nameof(imgTaxObj)); } }
+        public byte imgTaxObj { get => _imgTaxObj; set => Set(ref _imgTaxObj, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private decimal _priceEaInc;
-        public decimal PriceEaInc { get { return _priceEaInc; } set { _priceEaInc = value; OnPropertyChanged(nameof(PriceEaInc)); } }
+        public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _lineTaxAmt;
-        public decimal LineTaxAmt { get { return _lineTaxAmt; } set { _lineTaxAmt = value; OnPropertyChanged(nameof(LineTaxAmt)); } }
+        public decimal LineTaxAmt { get => _lineTaxAmt; set => Set(ref _lineTaxAmt, value); }
         private decimal _lineTotInc;
-        public decimal LineTotInc { get { return _lineTotInc; } set { _lineTotInc = value; OnPropertyChanged(nameof(LineTotInc)); } }
+        public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private decimal _lineDiscPerc;
-        public decimal LineDiscPerc { get { return _lineDiscPerc; } set { _lineDiscPerc = value; OnPropertyChanged(nameof(LineDiscPerc)); } }
+        public decimal LineDiscPerc { get => _lineDiscPerc; set => Set(ref _lineDiscPerc, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private int _isAllowPrcChg;
-        public int IsAllowPrcChg { get { return _isAllowPrcChg; } set { _isAllowPrcChg = value; OnPropertyChanged(nameof(IsAllowPrcChg)); } }
+        public int IsAllowPrcChg { get => _isAllowPrcChg; set => Set(ref _isAllowPrcChg, value); }
         private string _invField1;
-        public string InvField1 { get { return _invField1; } set { _invField1 = value; OnPropertyChanged(nameof(InvField1)); } }
+        public string InvField1 { get => _invField1; set => Set(ref _invField1, value); }
         private string _invField2;
-        public string InvField2 { get { return _invField2; } set { _invField2 = value; OnPropertyChanged(nameof(InvField2)); } }
+        public string InvField2 { get => _invField2; set => Set(ref _invField2, value); }
         private string _invField3;
-        public string InvField3 { get { return _invField3; } set { _invField3 = value; OnPropertyChanged(nameof(InvField3)); } }
+        public string InvField3 { get => _invField3; set => Set(ref _invField3, value); }
         private string _invField4;
-        public string InvField4 { get { return _invField4; } set { _invField4 = value; OnPropertyChanged(nameof(InvField4)); } }
+        public string InvField4 { get => _invField4; set => Set(ref _invField4, value); }
         private string _invField5;
-        public string InvField5 { get { return _invField5; } set { _invField5 = value; OnPropertyChanged(nameof(InvField5)); } }
+        public string InvField5 { get => _invField5; set => Set(ref _invField5, value); }
         private string _invField6;
-        public string InvField6 { get { return _invField6; } set { _invField6 = value; OnPropertyChanged(nameof(InvField6)); } }
+        public string InvField6 { get => _invField6; set => Set(ref _invField6, value); }
         private string _lineField1;
-        public string LineField1 { get { return _lineField1; } set { _lineField1 = value; OnPropertyChanged(nameof(LineField1)); } }
+        public string LineField1 { get => _lineField1; set => Set(ref _lineField1, value); }
         private string _lineField2;
-        public string LineField2 { get { return _lineField2; } set { _lineField2 = value; OnPropertyChanged(nameof(LineField2)); } }
+        public string LineField2 { get => _lineField2; set => Set(ref _lineField2, value); }
         private string _lineField3;
-        public string LineField3 { get { return _lineField3; } set { _lineField3 = value; OnPropertyChanged(nameof(LineField3)); } }
+        public string LineField3 { get => _lineField3; set => Set(ref _lineField3, value); }
         private string _lineField4;
-        public string LineField4 { get { return _lineField4; } set { _lineField4 = value; OnPropertyChanged(nameof(LineField4)); } }
+        public string LineField4 { get => _lineField4; set => Set(ref _lineField4, value); }
         private string _lineField5;
-        public string LineField5 { get { return _lineField5; } set { _lineField5 = value; OnPropertyChanged(nameof(LineField5)); } }
+        public string LineField5 { get => _lineField5; set => Set(ref _lineField5, value); }
         private string _lineField6;
-        public string LineField6 { get { return _lineField6; } set { _lineField6 = value; OnPropertyChanged(nameof(LineField6)); } }
+        public string LineField6 { get => _lineField6; set => Set(ref _lineField6, value); }
         private string _lineField7;
-        public string LineField7 { get { return _lineField7; } set { _lineField7 = value; OnPropertyChanged(nameof(LineField7)); } }
+        public string LineField7 { get => _lineField7; set => Set(ref _lineField7, value); }
         private string _lineField8;
-        public string LineField8 { get { return _lineField8; } set { _lineField8 = value; OnPropertyChanged(nameof(LineField8)); } }
+        public string LineField8 { get => _lineField8; set => Set(ref _lineField8, value); }
         private string _lineField9;
-        public string LineField9 { get { return _lineField9; } set { _lineField9 = value; OnPropertyChanged(nameof(LineField9)); } }
+        public string LineField9 { get => _lineField9; set => Set(ref _lineField9, value); }
         private string _lineField10;
-        public string LineField10 { get { return _lineField10; } set { _lineField10 = value; OnPropertyChanged(nameof(LineField10)); } }
+        public string LineField10 { get => _lineField10; set => Set(ref _lineField10, value); }
         private string _lineField11;
-        public string LineField11 { get { return _lineField11; } set { _lineField11 = value; OnPropertyChanged(nameof(LineField11)); } }
+        public string LineField11 { get => _lineField11; set => Set(ref _lineField11, value); }
         private string _lineField12;
-        public string LineField12 { get { return _lineField12; } set { _lineField12 = value; OnPropertyChanged(nameof(LineField12)); } }
+        public string LineField12 { get => _lineField12; set => Set(ref _lineField12, value); }
         private bool _isDimensionExist;
-        public bool IsDimensionExist { get { return _isDimensionExist; } set { _isDimensionExist = value; OnPropertyChanged(nameof(IsDimensionExist)); } }
+        public bool IsDimensionExist { get => _isDimensionExist; set => Set(ref _isDimensionExist, value); }
         private bool _isInvSerialType;
-        public bool IsInvSerialType { get { return _isInvSerialType; } set { _isInvSerialType = value; OnPropertyChanged(nameof(IsInvSerialType)); } }
+        public bool IsInvSerialType { get => _isInvSerialType; set => Set(ref _isInvSerialType, value); }
         private decimal _lineDiscAmt;
-        public decimal LineDiscAmt { get { return _lineDiscAmt; } set { _lineDiscAmt = value; OnPropertyChanged(nameof(LineDiscAmt)); } }
+        public decimal LineDiscAmt { get => _lineDiscAmt; set => Set(ref _lineDiscAmt, value); }
         private decimal _stockQty;
-        public decimal StockQty { get { return _stockQty; } set { _stockQty = value; OnPropertyChanged(nameof(StockQty)); } }
+        public decimal StockQty { get => _stockQty; set => Set(ref _stockQty, value); }
         private string _stockUnit;
-        public string StockUnit { get { return _stockUnit; } set { _stockUnit = value; OnPropertyChanged(nameof(StockUnit)); } }
+        public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private string _rEName;
-        public string REName { get { return _rEName; } set { _rEName = value; OnPropertyChanged(nameof(REName)); } }
+        public string REName { get => _rEName; set => Set(ref _rEName, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _dimProCode;
-        public string DimProCode { get { return _dimProCode; } set { _dimProCode = value; OnPropertyChanged(nameof(DimProCode)); } }
+        public string DimProCode { get => _dimProCode; set => Set(ref _dimProCode, value); }
         private decimal _mass;
-        public decimal Mass { get { return _mass; } set { _mass = value; OnPropertyChanged(nameof(Mass)); } }
+        public decimal Mass { get => _mass; set => Set(ref _mass, value); }
         private decimal _volumetricWeight;
-        public decimal VolumetricWeight { get { return _volumetricWeight; } set { _volumetricWeight = value; OnPropertyChanged(nameof(VolumetricWeight)); } }
+        public decimal VolumetricWeight { get => _volumetricWeight; set => Set(ref _volumetricWeight, value); }
         private string _unitOfMeasure;
-        public string UnitOfMeasure { get { return _unitOfMeasure; } set { _unitOfMeasure = value; OnPropertyChanged(nameof(UnitOfMeasure)); } }
+        public string UnitOfMeasure { get => _unitOfMeasure; set => Set(ref _unitOfMeasure, value); }
         private decimal _sellFromStock;
-        public decimal SellFromStock { get { return _sellFromStock; } set { _sellFromStock = value; OnPropertyChanged(nameof(SellFromStock)); } }
+        public decimal SellFromStock { get => _sellFromStock; set => Set(ref _sellFromStock, value); }
     }
 
     public partial class SalesREEntity : BaseEntity
     {
         private string _recurringName;
-        public string RecurringName { get { return _recurringName; } set { _recurringName = value; OnPropertyChanged(nameof(RecurringName)); } }
+        public string RecurringName { get => _recurringName; set => Set(ref _recurringName, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private decimal _lineDiscPerc;
-        public decimal LineDiscPerc { get { return _lineDiscPerc; } set { _lineDiscPerc = value; OnPropertyChanged(nameof(LineDiscPerc)); } }
+        public decimal LineDiscPerc { get => _lineDiscPerc; set => Set(ref _lineDiscPerc, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _paidBy;
-        public string PaidBy { get { return _paidBy; } set { _paidBy = value; OnPropertyChanged(nameof(PaidBy)); } }
+        public string PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
         private decimal _vAT;
-        public decimal VAT { get { return _vAT; } set { _vAT = value; OnPropertyChanged(nameof(VAT)); } }
+        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private DateTime _lastProcDate;
-        public DateTime LastProcDate { get { return _lastProcDate; } set { _lastProcDate = value; OnPropertyChanged(nameof(LastProcDate)); } }
+        public DateTime LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
         private string _accountNumber;
-        public string AccountNumber { get { return _accountNumber; } set { _accountNumber = value; OnPropertyChanged(nameof(AccountNumber)); } }
+        public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private string _additionalInfo;
-        public string AdditionalInfo { get { return _additionalInfo; } set { _additionalInfo = value; OnPropertyChanged(nameof(AdditionalInfo)); } }
+        public string AdditionalInfo { get => _additionalInfo; set => Set(ref _additionalInfo, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _lineDiscAmt;
-        public decimal LineDiscAmt { get { return _lineDiscAmt; } set { _lineDiscAmt = value; OnPropertyChanged(nameof(LineDiscAmt)); } }
+        public decimal LineDiscAmt { get => _lineDiscAmt; set => Set(ref _lineDiscAmt, value); }
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private decimal _discountAmount;
-        public decimal DiscountAmount { get { return _discountAmount; } set { _discountAmount = value; OnPropertyChanged(nameof(DiscountAmount)); } }
+        public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private string _inventoryNumber;
-        public string InventoryNumber { get { return _inventoryNumber; } set { _inventoryNumber = value; OnPropertyChanged(nameof(InventoryNumber)); } }
+        public string InventoryNumber { get => _inventoryNumber; set => Set(ref _inventoryNumber, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private decimal _discountPerc;
-        public decimal DiscountPerc { get { return _discountPerc; } set { _discountPerc = value; OnPropertyChanged(nameof(DiscountPerc)); } }
+        public decimal DiscountPerc { get => _discountPerc; set => Set(ref _discountPerc, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private decimal _lineTaxAmt;
-        public decimal LineTaxAmt { get { return _lineTaxAmt; } set { _lineTaxAmt = value; OnPropertyChanged(nameof(LineTaxAmt)); } }
+        public decimal LineTaxAmt { get => _lineTaxAmt; set => Set(ref _lineTaxAmt, value); }
         private decimal _lineTotInc;
-        public decimal LineTotInc { get { return _lineTotInc; } set { _lineTotInc = value; OnPropertyChanged(nameof(LineTotInc)); } }
+        public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
         private string _displayLastProcDate;
-        public string DisplayLastProcDate { get { return _displayLastProcDate; } set { _displayLastProcDate = value; OnPropertyChanged(nameof(DisplayLastProcDate)); } }
+        public string DisplayLastProcDate { get => _displayLastProcDate; set => Set(ref _displayLastProcDate, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private decimal _priceEaInc;
-        public decimal PriceEaInc { get { return _priceEaInc; } set { _priceEaInc = value; OnPropertyChanged(nameof(PriceEaInc)); } }
+        public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private string _inventoryField1;
-        public string InventoryField1 { get { return _inventoryField1; } set { _inventoryField1 = value; OnPropertyChanged(nameof(InventoryField1)); } }
+        public string InventoryField1 { get => _inventoryField1; set => Set(ref _inventoryField1, value); }
         private string _inventoryField2;
-        public string InventoryField2 { get { return _inventoryField2; } set { _inventoryField2 = value; OnPropertyChanged(nameof(InventoryField2)); } }
+        public string InventoryField2 { get => _inventoryField2; set => Set(ref _inventoryField2, value); }
         private string _inventoryField3;
-        public string InventoryField3 { get { return _inventoryField3; } set { _inventoryField3 = value; OnPropertyChanged(nameof(InventoryField3)); } }
+        public string InventoryField3 { get => _inventoryField3; set => Set(ref _inventoryField3, value); }
         private string _inventoryField4;
-        public string InventoryField4 { get { return _inventoryField4; } set { _inventoryField4 = value; OnPropertyChanged(nameof(InventoryField4)); } }
+        public string InventoryField4 { get => _inventoryField4; set => Set(ref _inventoryField4, value); }
         private string _inventoryField5;
-        public string InventoryField5 { get { return _inventoryField5; } set { _inventoryField5 = value; OnPropertyChanged(nameof(InventoryField5)); } }
+        public string InventoryField5 { get => _inventoryField5; set => Set(ref _inventoryField5, value); }
         private string _inventoryField6;
-        public string InventoryField6 { get { return _inventoryField6; } set { _inventoryField6 = value; OnPropertyChanged(nameof(InventoryField6)); } }
+        public string InventoryField6 { get => _inventoryField6; set => Set(ref _inventoryField6, value); }
         private string _lineField1;
-        public string LineField1 { get { return _lineField1; } set { _lineField1 = value; OnPropertyChanged(nameof(LineField1)); } }
+        public string LineField1 { get => _lineField1; set => Set(ref _lineField1, value); }
         private string _lineField2;
-        public string LineField2 { get { return _lineField2; } set { _lineField2 = value; OnPropertyChanged(nameof(LineField2)); } }
+        public string LineField2 { get => _lineField2; set => Set(ref _lineField2, value); }
         private string _lineField3;
-        public string LineField3 { get { return _lineField3; } set { _lineField3 = value; OnPropertyChanged(nameof(LineField3)); } }
+        public string LineField3 { get => _lineField3; set => Set(ref _lineField3, value); }
         private string _lineField4;
-        public string LineField4 { get { return _lineField4; } set { _lineField4 = value; OnPropertyChanged(nameof(LineField4)); } }
+        public string LineField4 { get => _lineField4; set => Set(ref _lineField4, value); }
         private string _lineField5;
-        public string LineField5 { get { return _lineField5; } set { _lineField5 = value; OnPropertyChanged(nameof(LineField5)); } }
+        public string LineField5 { get => _lineField5; set => Set(ref _lineField5, value); }
         private string _lineField6;
-        public string LineField6 { get { return _lineField6; } set { _lineField6 = value; OnPropertyChanged(nameof(LineField6)); } }
+        public string LineField6 { get => _lineField6; set => Set(ref _lineField6, value); }
         private string _lineField7;
-        public string LineField7 { get { return _lineField7; } set { _lineField7 = value; OnPropertyChanged(nameof(LineField7)); } }
+        public string LineField7 { get => _lineField7; set => Set(ref _lineField7, value); }
         private string _lineField8;
-        public string LineField8 { get { return _lineField8; } set { _lineField8 = value; OnPropertyChanged(nameof(LineField8)); } }
+        public string LineField8 { get => _lineField8; set => Set(ref _lineField8, value); }
         private string _lineField9;
-        public string LineField9 { get { return _lineField9; } set { _lineField9 = value; OnPropertyChanged(nameof(LineField9)); } }
+        public string LineField9 { get => _lineField9; set => Set(ref _lineField9, value); }
         private string _lineField10;
-        public string LineField10 { get { return _lineField10; } set { _lineField10 = value; OnPropertyChanged(nameof(LineField10)); } }
+        public string LineField10 { get => _lineField10; set => Set(ref _lineField10, value); }
         private string _lineField11;
-        public string LineField11 { get { return _lineField11; } set { _lineField11 = value; OnPropertyChanged(nameof(LineField11)); } }
+        public string LineField11 { get => _lineField11; set => Set(ref _lineField11, value); }
         private string _lineField12;
-        public string LineField12 { get { return _lineField12; } set { _lineField12 = value; OnPropertyChanged(nameof(LineField12)); } }
+        public string LineField12 { get => _lineField12; set => Set(ref _lineField12, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private string _paidByCode;
-        public string PaidByCode { get { return _paidByCode; } set { _paidByCode = value; OnPropertyChanged(nameof(PaidByCode)); } }
+        public string PaidByCode { get => _paidByCode; set => Set(ref _paidByCode, value); }
     }
 
     public partial class SalesRetrieveCatSettingsEntity : BaseEntity
     {
         private string _installSaleFC;
-        public string InstallSaleFC { get { return _installSaleFC; } set { _installSaleFC = value; OnPropertyChanged(nameof(InstallSaleFC)); } }
+        public string InstallSaleFC { get => _installSaleFC; set => Set(ref _installSaleFC, value); }
         private decimal _installSaleTaxCode;
-        public decimal InstallSaleTaxCode { get { return _installSaleTaxCode; } set { _installSaleTaxCode = value; OnPropertyChanged(nameof(InstallSaleTaxCode)); } }
+        public decimal InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
         private decimal _iSDefDep;
-        public decimal ISDefDep { get { return _iSDefDep; } set { _iSDefDep = value; OnPropertyChanged(nameof(ISDefDep)); } }
+        public decimal ISDefDep { get => _iSDefDep; set => Set(ref _iSDefDep, value); }
         private decimal _iSDefIns;
-        public decimal ISDefIns { get { return _iSDefIns; } set { _iSDefIns = value; OnPropertyChanged(nameof(ISDefIns)); } }
+        public decimal ISDefIns { get => _iSDefIns; set => Set(ref _iSDefIns, value); }
         private decimal _iSDefFinChrge;
-        public decimal ISDefFinChrge { get { return _iSDefFinChrge; } set { _iSDefFinChrge = value; OnPropertyChanged(nameof(ISDefFinChrge)); } }
+        public decimal ISDefFinChrge { get => _iSDefFinChrge; set => Set(ref _iSDefFinChrge, value); }
         private decimal? _arrPenalty;
-        public decimal? ArrPenalty { get { return _arrPenalty; } set { _arrPenalty = value; OnPropertyChanged(nameof(ArrPenalty)); } }
+        public decimal? ArrPenalty { get => _arrPenalty; set => Set(ref _arrPenalty, value); }
     }
 
     public partial class SalesSaveDocSetEntity : BaseEntity
     {
         private SalesREEntity _salesREEntity;
-        public SalesREEntity SalesREEntity { get { return _salesREEntity; } set { _salesREEntity = value; OnPropertyChanged(nameof(SalesREEntity)); } }
+        public SalesREEntity SalesREEntity { get => _salesREEntity; set => Set(ref _salesREEntity, value); }
         private List<SalesREDTCustomEntity> _salesREDTCustomEntities;
-        public List<SalesREDTCustomEntity> SalesREDTCustomEntities { get { return _salesREDTCustomEntities; } set { _salesREDTCustomEntities = value; OnPropertyChanged(nameof(SalesREDTCustomEntities)); } }
+        public List<SalesREDTCustomEntity> SalesREDTCustomEntities { get => _salesREDTCustomEntities; set => Set(ref _salesREDTCustomEntities, value); }
         private List<InvoiceDocDimensionsEntity> _invoiceDocDimensionsEntities;
-        public List<InvoiceDocDimensionsEntity> InvoiceDocDimensionsEntities { get { return _invoiceDocDimensionsEntities; } set { _invoiceDocDimensionsEntities = value; OnPropertyChanged(nameof(InvoiceDocDimensionsEntities)); } }
+        public List<InvoiceDocDimensionsEntity> InvoiceDocDimensionsEntities { get => _invoiceDocDimensionsEntities; set => Set(ref _invoiceDocDimensionsEntities, value); }
     }
 
     public partial class SegmentAccountEntity : BaseEntity
     {
         private bool _isChecked;
-        public bool IsChecked { get { return _isChecked; } set { _isChecked = value; OnPropertyChanged(nameof(IsChecked)); } }
+        public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
     }
 
     public partial class SelectionControlItemsEntity : BaseEntity
     {
         private bool _isAssets;
-        public bool IsAssets { get { return _isAssets; } set { _isAssets = value; OnPropertyChanged(nameof(IsAssets)); } }
+        public bool IsAssets { get => _isAssets; set => Set(ref _isAssets, value); }
         private bool _isAll;
-        public bool IsAll { get { return _isAll; } set { _isAll = value; OnPropertyChanged(nameof(IsAll)); } }
+        public bool IsAll { get => _isAll; set => Set(ref _isAll, value); }
         private bool _isCategory;
-        public bool IsCategory { get { return _isCategory; } set { _isCategory = value; OnPropertyChanged(nameof(IsCategory)); } }
+        public bool IsCategory { get => _isCategory; set => Set(ref _isCategory, value); }
         private bool _isAccountSets;
-        public bool IsAccountSets { get { return _isAccountSets; } set { _isAccountSets = value; OnPropertyChanged(nameof(IsAccountSets)); } }
+        public bool IsAccountSets { get => _isAccountSets; set => Set(ref _isAccountSets, value); }
         private bool _isItems;
-        public bool IsItems { get { return _isItems; } set { _isItems = value; OnPropertyChanged(nameof(IsItems)); } }
+        public bool IsItems { get => _isItems; set => Set(ref _isItems, value); }
         private bool _isService;
-        public bool IsService { get { return _isService; } set { _isService = value; OnPropertyChanged(nameof(IsService)); } }
+        public bool IsService { get => _isService; set => Set(ref _isService, value); }
         private bool _isBuyout;
-        public bool IsBuyout { get { return _isBuyout; } set { _isBuyout = value; OnPropertyChanged(nameof(IsBuyout)); } }
+        public bool IsBuyout { get => _isBuyout; set => Set(ref _isBuyout, value); }
     }
 
     public partial class SerialNumberAdjustEntity : BaseEntity
     {
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private bool _isExpiryDateExists;
-        public bool IsExpiryDateExists { get { return _isExpiryDateExists; } set { _isExpiryDateExists = value; OnPropertyChanged(nameof(IsExpiryDateExists)); } }
+        public bool IsExpiryDateExists { get => _isExpiryDateExists; set => Set(ref _isExpiryDateExists, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private int _serialLotType;
-        public int SerialLotType { get { return _serialLotType; } set { _serialLotType = value; OnPropertyChanged(nameof(SerialLotType)); } }
+        public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isDimensionExists;
-        public bool IsDimensionExists { get { return _isDimensionExists; } set { _isDimensionExists = value; OnPropertyChanged(nameof(IsDimensionExists)); } }
+        public bool IsDimensionExists { get => _isDimensionExists; set => Set(ref _isDimensionExists, value); }
         private string _dimension;
-        public string Dimension { get { return _dimension; } set { _dimension = value; OnPropertyChanged(nameof(Dimension)); } }
+        public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
         private string _binID;
-        public string BinID { get { return _binID; } set { _binID = value; OnPropertyChanged(nameof(BinID)); } }
+        public string BinID { get => _binID; set => Set(ref _binID, value); }
         private string _bin;
-        public string Bin { get { return _bin; } set { _bin = value; OnPropertyChanged(nameof(Bin)); } }
+        public string Bin { get => _bin; set => Set(ref _bin, value); }
         private DateTime? _expiryDate;
-        public DateTime? ExpiryDate { get { return _expiryDate; } set { _expiryDate = value; OnPropertyChanged(nameof(ExpiryDate)); } }
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private string _lastDoc;
-        public string LastDoc { get { return _lastDoc; } set { _lastDoc = value; OnPropertyChanged(nameof(LastDoc)); } }
+        public string LastDoc { get => _lastDoc; set => Set(ref _lastDoc, value); }
         private int _lastStatus;
-        public int LastStatus { get { return _lastStatus; } set { _lastStatus = value; OnPropertyChanged(nameof(LastStatus)); } }
+        public int LastStatus { get => _lastStatus; set => Set(ref _lastStatus, value); }
     }
 
     public partial class SerialNumberEntity : BaseEntity
     {
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private DateTime? _expiryDate;
-        public DateTime? ExpiryDate { get { return _expiryDate; } set { _expiryDate = value; OnPropertyChanged(nameof(ExpiryDate)); } }
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private int _serialLotType;
-        public int SerialLotType { get { return _serialLotType; } set { _serialLotType = value; OnPropertyChanged(nameof(SerialLotType)); } }
+        public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private string _oldSerialNumber;
-        public string OldSerialNumber { get { return _oldSerialNumber; } set { _oldSerialNumber = value; OnPropertyChanged(nameof(OldSerialNumber)); } }
+        public string OldSerialNumber { get => _oldSerialNumber; set => Set(ref _oldSerialNumber, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private decimal _oldQuantity;
-        public decimal OldQuantity { get { return _oldQuantity; } set { _oldQuantity = value; OnPropertyChanged(nameof(OldQuantity)); } }
+        public decimal OldQuantity { get => _oldQuantity; set => Set(ref _oldQuantity, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _bin;
-        public string Bin { get { return _bin; } set { _bin = value; OnPropertyChanged(nameof(Bin)); } }
+        public string Bin { get => _bin; set => Set(ref _bin, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private DateTime _oldExpiryDate;
-        public DateTime OldExpiryDate { get { return _oldExpiryDate; } set { _oldExpiryDate = value; OnPropertyChanged(nameof(OldExpiryDate)); } }
+        public DateTime OldExpiryDate { get => _oldExpiryDate; set => Set(ref _oldExpiryDate, value); }
         private string _lastDoc;
-        public string LastDoc { get { return _lastDoc; } set { _lastDoc = value; OnPropertyChanged(nameof(LastDoc)); } }
+        public string LastDoc { get => _lastDoc; set => Set(ref _lastDoc, value); }
         private string _dimension;
-        public string Dimension { get { return _dimension; } set { _dimension = value; OnPropertyChanged(nameof(Dimension)); } }
+        public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
         private int _lastStatus;
-        public int LastStatus { get { return _lastStatus; } set { _lastStatus = value; OnPropertyChanged(nameof(LastStatus)); } }
+        public int LastStatus { get => _lastStatus; set => Set(ref _lastStatus, value); }
         private bool _isExpiryDateExists;
-        public bool IsExpiryDateExists { get { return _isExpiryDateExists; } set { _isExpiryDateExists = value; OnPropertyChanged(nameof(IsExpiryDateExists)); } }
+        public bool IsExpiryDateExists { get => _isExpiryDateExists; set => Set(ref _isExpiryDateExists, value); }
         private bool _isDimensionExists;
-        public bool IsDimensionExists { get { return _isDimensionExists; } set { _isDimensionExists = value; OnPropertyChanged(nameof(IsDimensionExists)); } }
+        public bool IsDimensionExists { get => _isDimensionExists; set => Set(ref _isDimensionExists, value); }
         private string _oldLocation;
-        public string OldLocation { get { return _oldLocation; } set { _oldLocation = value; OnPropertyChanged(nameof(OldLocation)); } }
+        public string OldLocation { get => _oldLocation; set => Set(ref _oldLocation, value); }
         private int _oldSerialLotType;
-        public int OldSerialLotType { get { return _oldSerialLotType; } set { _oldSerialLotType = value; OnPropertyChanged(nameof(OldSerialLotType)); } }
+        public int OldSerialLotType { get => _oldSerialLotType; set => Set(ref _oldSerialLotType, value); }
         private string _oldLastDoc;
-        public string OldLastDoc { get { return _oldLastDoc; } set { _oldLastDoc = value; OnPropertyChanged(nameof(OldLastDoc)); } }
+        public string OldLastDoc { get => _oldLastDoc; set => Set(ref _oldLastDoc, value); }
         private int _oldLastStatus;
-        public int OldLastStatus { get { return _oldLastStatus; } set { _oldLastStatus = value; OnPropertyChanged(nameof(OldLastStatus)); } }
+        public int OldLastStatus { get => _oldLastStatus; set => Set(ref _oldLastStatus, value); }
         private int _oldLineNumber;
-        public int OldLineNumber { get { return _oldLineNumber; } set { _oldLineNumber = value; OnPropertyChanged(nameof(OldLineNumber)); } }
+        public int OldLineNumber { get => _oldLineNumber; set => Set(ref _oldLineNumber, value); }
         private string _invSerialType;
-        public string InvSerialType { get { return _invSerialType; } set { _invSerialType = value; OnPropertyChanged(nameof(InvSerialType)); } }
+        public string InvSerialType { get => _invSerialType; set => Set(ref _invSerialType, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _isBinPicking;
-        public bool IsBinPicking { get { return _isBinPicking; } set { _isBinPicking = value; OnPropertyChanged(nameof(IsBinPicking)); } }
+        public bool IsBinPicking { get => _isBinPicking; set => Set(ref _isBinPicking, value); }
         private Guid _dimensionGuId;
-        public Guid DimensionGuId { get { return _dimensionGuId; } set { _dimensionGuId = value; OnPropertyChanged(nameof(DimensionGuId)); } }
+        public Guid DimensionGuId { get => _dimensionGuId; set => Set(ref _dimensionGuId, value); }
         private string _autLoadSN;
-        public string AutLoadSN { get { return _autLoadSN; } set { _autLoadSN = value; OnPropertyChanged(nameof(AutLoadSN)); } }
+        public string AutLoadSN { get => _autLoadSN; set => Set(ref _autLoadSN, value); }
         private long _serailNumberBinId;
-        public long SerailNumberBinId { get { return _serailNumberBinId; } set { _serailNumberBinId = value; OnPropertyChanged(nameof(SerailNumberBinId)); } }
+        public long SerailNumberBinId { get => _serailNumberBinId; set => Set(ref _serailNumberBinId, value); }
         private decimal _availQty;
-        public decimal AvailQty { get { return _availQty; } set { _availQty = value; OnPropertyChanged(nameof(AvailQty)); } }
+        public decimal AvailQty { get => _availQty; set => Set(ref _availQty, value); }
         private decimal _neededQty;
-        public decimal NeededQty { get { return _neededQty; } set { _neededQty = value; OnPropertyChanged(nameof(NeededQty)); } }
+        public decimal NeededQty { get => _neededQty; set => Set(ref _neededQty, value); }
         private bool _isFromWarehouseMap;
-        public bool IsFromWarehouseMap { get { return _isFromWarehouseMap; } set { _isFromWarehouseMap = value; OnPropertyChanged(nameof(IsFromWarehouseMap)); } }
+        public bool IsFromWarehouseMap { get => _isFromWarehouseMap; set => Set(ref _isFromWarehouseMap, value); }
         private bool _isWHMapItemLoadingProceed;
-        public bool IsWHMapItemLoadingProceed { get { return _isWHMapItemLoadingProceed; } set { _isWHMapItemLoadingProceed = value; OnPropertyChanged(nameof(IsWHMapItemLoadingProceed)); } }
+        public bool IsWHMapItemLoadingProceed { get => _isWHMapItemLoadingProceed; set => Set(ref _isWHMapItemLoadingProceed, value); }
     }
 
     public partial class SerialNumberTrackingEntity : BaseEntity
@@ -1634,65 +1632,65 @@ namespace Palladium.Entities
     public partial class SerialNumbersListEntity : BaseEntity
     {
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _serialLotNumber;
-        public string SerialLotNumber { get { return _serialLotNumber; } set { _serialLotNumber = value; OnPropertyChanged(nameof(SerialLotNumber)); } }
+        public string SerialLotNumber { get => _serialLotNumber; set => Set(ref _serialLotNumber, value); }
         private string _binID;
-        public string BinID { get { return _binID; } set { _binID = value; OnPropertyChanged(nameof(BinID)); } }
+        public string BinID { get => _binID; set => Set(ref _binID, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _dimensions;
-        public string Dimensions { get { return _dimensions; } set { _dimensions = value; OnPropertyChanged(nameof(Dimensions)); } }
+        public string Dimensions { get => _dimensions; set => Set(ref _dimensions, value); }
         private DateTime? _expiryDate;
-        public DateTime? ExpiryDate { get { return _expiryDate; } set { _expiryDate = value; OnPropertyChanged(nameof(ExpiryDate)); } }
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private string _bin;
-        public string Bin { get { return _bin; } set { _bin = value; OnPropertyChanged(nameof(Bin)); } }
+        public string Bin { get => _bin; set => Set(ref _bin, value); }
         private bool _isExpiryDate;
-        public bool IsExpiryDate { get { return _isExpiryDate; } set { _isExpiryDate = value; OnPropertyChanged(nameof(IsExpiryDate)); } }
+        public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
     }
 
     public partial class SerialNumbersSetEntity : BaseEntity
     {
         private string _inventoryType;
-        public string InventoryType { get { return _inventoryType; } set { _inventoryType = value; OnPropertyChanged(nameof(InventoryType)); } }
+        public string InventoryType { get => _inventoryType; set => Set(ref _inventoryType, value); }
         private bool _isExpiryDate;
-        public bool IsExpiryDate { get { return _isExpiryDate; } set { _isExpiryDate = value; OnPropertyChanged(nameof(IsExpiryDate)); } }
+        public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _searchText;
-        public string SearchText { get { return _searchText; } set { _searchText = value; OnPropertyChanged(nameof(SearchText)); } }
+        public string SearchText { get => _searchText; set => Set(ref _searchText, value); }
         private bool _isManReversal;
-        public bool IsManReversal { get { return _isManReversal; } set { _isManReversal = value; OnPropertyChanged(nameof(IsManReversal)); } }
+        public bool IsManReversal { get => _isManReversal; set => Set(ref _isManReversal, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private bool _isPickTicket;
-        public bool IsPickTicket { get { return _isPickTicket; } set { _isPickTicket = value; OnPropertyChanged(nameof(IsPickTicket)); } }
+        public bool IsPickTicket { get => _isPickTicket; set => Set(ref _isPickTicket, value); }
         private bool _isSalesOrder;
-        public bool IsSalesOrder { get { return _isSalesOrder; } set { _isSalesOrder = value; OnPropertyChanged(nameof(IsSalesOrder)); } }
+        public bool IsSalesOrder { get => _isSalesOrder; set => Set(ref _isSalesOrder, value); }
         private bool _isDimensions;
-        public bool IsDimensions { get { return _isDimensions; } set { _isDimensions = value; OnPropertyChanged(nameof(IsDimensions)); } }
+        public bool IsDimensions { get => _isDimensions; set => Set(ref _isDimensions, value); }
         private string _manRevJobNumber;
-        public string ManRevJobNumber { get { return _manRevJobNumber; } set { _manRevJobNumber = value; OnPropertyChanged(nameof(ManRevJobNumber)); } }
+        public string ManRevJobNumber { get => _manRevJobNumber; set => Set(ref _manRevJobNumber, value); }
         private int _wIPReturn;
-        public int WIPReturn { get { return _wIPReturn; } set { _wIPReturn = value; OnPropertyChanged(nameof(WIPReturn)); } }
+        public int WIPReturn { get => _wIPReturn; set => Set(ref _wIPReturn, value); }
         private bool _isWIPReturn;
-        public bool IsWIPReturn { get { return _isWIPReturn; } set { _isWIPReturn = value; OnPropertyChanged(nameof(IsWIPReturn)); } }
+        public bool IsWIPReturn { get => _isWIPReturn; set => Set(ref _isWIPReturn, value); }
         private string _binIds;
-        public string BinIds { get { return _binIds; } set { _binIds = value; OnPropertyChanged(nameof(BinIds)); } }
+        public string BinIds { get => _binIds; set => Set(ref _binIds, value); }
         private string _pkTkDocID;
-        public string PkTkDocID { get { return _pkTkDocID; } set { _pkTkDocID = value; OnPropertyChanged(nameof(PkTkDocID)); } }
+        public string PkTkDocID { get => _pkTkDocID; set => Set(ref _pkTkDocID, value); }
         private int _dAAccrualType;
-        public int DAAccrualType { get { return _dAAccrualType; } set { _dAAccrualType = value; OnPropertyChanged(nameof(DAAccrualType)); } }
+        public int DAAccrualType { get => _dAAccrualType; set => Set(ref _dAAccrualType, value); }
         private string _dADocID;
-        public string DADocID { get { return _dADocID; } set { _dADocID = value; OnPropertyChanged(nameof(DADocID)); } }
+        public string DADocID { get => _dADocID; set => Set(ref _dADocID, value); }
         private bool _isSalesInvoice;
-        public bool IsSalesInvoice { get { return _isSalesInvoice; } set { _isSalesInvoice = value; OnPropertyChanged(nameof(IsSalesInvoice)); } }
+        public bool IsSalesInvoice { get => _isSalesInvoice; set => Set(ref _isSalesInvoice, value); }
         private bool _isAdjusting;
-        public bool IsAdjusting { get { return _isAdjusting; } set { _isAdjusting = value; OnPropertyChanged(nameof(IsAdjusting)); } }
+        public bool IsAdjusting { get => _isAdjusting; set => Set(ref _isAdjusting, value); }
         private bool _isConvertingDA;
-        public bool IsConvertingDA { get { return _isConvertingDA; } set { _isConvertingDA = value; OnPropertyChanged(nameof(IsConvertingDA)); } }
+        public bool IsConvertingDA { get => _isConvertingDA; set => Set(ref _isConvertingDA, value); }
     }
 
     public partial class SerialTrackingEntity : BaseEntity
@@ -1702,327 +1700,327 @@ namespace Palladium.Entities
     public partial class ServiceTypesEntity : BaseEntity
     {
         private string _serviceTypeCode;
-        public string ServiceTypeCode { get { return _serviceTypeCode; } set { _serviceTypeCode = value; OnPropertyChanged(nameof(ServiceTypeCode)); } }
+        public string ServiceTypeCode { get => _serviceTypeCode; set => Set(ref _serviceTypeCode, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _serviceTypeDesc;
-        public string ServiceTypeDesc { get { return _serviceTypeDesc; } set { _serviceTypeDesc = value; OnPropertyChanged(nameof(ServiceTypeDesc)); } }
+        public string ServiceTypeDesc { get => _serviceTypeDesc; set => Set(ref _serviceTypeDesc, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class ServiceableItemHistoryEntity : BaseEntity
     {
         private string _jobNumber;
-        public string JobNumber { get { return _jobNumber; } set { _jobNumber = value; OnPropertyChanged(nameof(JobNumber)); } }
+        public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
     }
 
     public partial class ServiceableItemImgEntity : BaseEntity
     {
         private int _imageID;
-        public int ImageID { get { return _imageID; } set { _imageID = value; OnPropertyChanged(nameof(ImageID)); } }
+        public int ImageID { get => _imageID; set => Set(ref _imageID, value); }
         private byte _imageData;
-        public byte ImageData { get { return _imageData; } set { _imageData = value; OnPropertyChanged(nameof(ImageData)); } }
+        public byte ImageData { get => _imageData; set => Set(ref _imageData, value); }
         private bool _isDefaultImage;
-        public bool IsDefaultImage { get { return _isDefaultImage; } set { _isDefaultImage = value; OnPropertyChanged(nameof(IsDefaultImage)); } }
+        public bool IsDefaultImage { get => _isDefaultImage; set => Set(ref _isDefaultImage, value); }
     }
 
     public partial class ServiceableItemTypeOptFieldsEntity : BaseEntity
     {
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _itemList;
-        public string ItemList { get { return _itemList; } set { _itemList = value; OnPropertyChanged(nameof(ItemList)); } }
+        public string ItemList { get => _itemList; set => Set(ref _itemList, value); }
         private int _fieldType;
-        public int FieldType { get { return _fieldType; } set { _fieldType = value; OnPropertyChanged(nameof(FieldType)); } }
+        public int FieldType { get => _fieldType; set => Set(ref _fieldType, value); }
         private string _value;
-        public string Value { get { return _value; } set { _value = value; OnPropertyChanged(nameof(Value)); } }
+        public string Value { get => _value; set => Set(ref _value, value); }
         private int _selectedFieldType;
-        public int SelectedFieldType { get { return _selectedFieldType; } set { _selectedFieldType = value; OnPropertyChanged(nameof(SelectedFieldType)); } }
+        public int SelectedFieldType { get => _selectedFieldType; set => Set(ref _selectedFieldType, value); }
         private bool _isEnabledItemList;
-        public bool IsEnabledItemList { get { return _isEnabledItemList; } set { _isEnabledItemList = value; OnPropertyChanged(nameof(IsEnabledItemList)); } }
+        public bool IsEnabledItemList { get => _isEnabledItemList; set => Set(ref _isEnabledItemList, value); }
         private int _fieldId;
-        public int FieldId { get { return _fieldId; } set { _fieldId = value; OnPropertyChanged(nameof(FieldId)); } }
+        public int FieldId { get => _fieldId; set => Set(ref _fieldId, value); }
         private bool _isMandatory;
-        public bool IsMandatory { get { return _isMandatory; } set { _isMandatory = value; OnPropertyChanged(nameof(IsMandatory)); } }
+        public bool IsMandatory { get => _isMandatory; set => Set(ref _isMandatory, value); }
         private ObservableCollection<ItemListEntity> _itemListForComboEntities;
-        public ObservableCollection<ItemListEntity> ItemListForComboEntities { get { return _itemListForComboEntities; } set { _itemListForComboEntities = value; OnPropertyChanged(nameof(ItemListForComboEntities)); } }
+        public ObservableCollection<ItemListEntity> ItemListForComboEntities { get => _itemListForComboEntities; set => Set(ref _itemListForComboEntities, value); }
         private string _fieldName;
-        public string FieldName { get { return _fieldName; } set { _fieldName = value; OnPropertyChanged(nameof(FieldName)); } }
+        public string FieldName { get => _fieldName; set => Set(ref _fieldName, value); }
         private string _displayOrder;
-        public string DisplayOrder { get { return _displayOrder; } set { _displayOrder = value; OnPropertyChanged(nameof(DisplayOrder)); } }
+        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private bool _isVisibleItemListBtn;
-        public bool IsVisibleItemListBtn { get { return _isVisibleItemListBtn; } set { _isVisibleItemListBtn = value; OnPropertyChanged(nameof(IsVisibleItemListBtn)); } }
+        public bool IsVisibleItemListBtn { get => _isVisibleItemListBtn; set => Set(ref _isVisibleItemListBtn, value); }
     }
 
     public partial class ServiceableItemTypesEntity : BaseEntity
     {
         private string _serviceableItemTypeCode;
-        public string ServiceableItemTypeCode { get { return _serviceableItemTypeCode; } set { _serviceableItemTypeCode = value; OnPropertyChanged(nameof(ServiceableItemTypeCode)); } }
+        public string ServiceableItemTypeCode { get => _serviceableItemTypeCode; set => Set(ref _serviceableItemTypeCode, value); }
         private long _serviceableItemTypeId;
-        public long ServiceableItemTypeId { get { return _serviceableItemTypeId; } set { _serviceableItemTypeId = value; OnPropertyChanged(nameof(ServiceableItemTypeId)); } }
+        public long ServiceableItemTypeId { get => _serviceableItemTypeId; set => Set(ref _serviceableItemTypeId, value); }
         private string _serviceableItemTypeDescription;
-        public string ServiceableItemTypeDescription { get { return _serviceableItemTypeDescription; } set { _serviceableItemTypeDescription = value; OnPropertyChanged(nameof(ServiceableItemTypeDescription)); } }
+        public string ServiceableItemTypeDescription { get => _serviceableItemTypeDescription; set => Set(ref _serviceableItemTypeDescription, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private decimal _frequencyOfService;
-        public decimal FrequencyOfService { get { return _frequencyOfService; } set { _frequencyOfService = value; OnPropertyChanged(nameof(FrequencyOfService)); } }
+        public decimal FrequencyOfService { get => _frequencyOfService; set => Set(ref _frequencyOfService, value); }
     }
 
     public partial class ServiceableItemsEntity : BaseEntity
     {
         private bool _isInternalAsset;
-        public bool IsInternalAsset { get { return _isInternalAsset; } set { _isInternalAsset = value; OnPropertyChanged(nameof(IsInternalAsset)); } }
+        public bool IsInternalAsset { get => _isInternalAsset; set => Set(ref _isInternalAsset, value); }
         private string _serviceableItemName;
-        public string ServiceableItemName { get { return _serviceableItemName; } set { _serviceableItemName = value; OnPropertyChanged(nameof(ServiceableItemName)); } }
+        public string ServiceableItemName { get => _serviceableItemName; set => Set(ref _serviceableItemName, value); }
         private string _serviceableItemCode;
-        public string ServiceableItemCode { get { return _serviceableItemCode; } set { _serviceableItemCode = value; OnPropertyChanged(nameof(ServiceableItemCode)); } }
+        public string ServiceableItemCode { get => _serviceableItemCode; set => Set(ref _serviceableItemCode, value); }
         private string _assetNumber;
-        public string AssetNumber { get { return _assetNumber; } set { _assetNumber = value; OnPropertyChanged(nameof(AssetNumber)); } }
+        public string AssetNumber { get => _assetNumber; set => Set(ref _assetNumber, value); }
         private string _assetServiceCostAccount;
-        public string AssetServiceCostAccount { get { return _assetServiceCostAccount; } set { _assetServiceCostAccount = value; OnPropertyChanged(nameof(AssetServiceCostAccount)); } }
+        public string AssetServiceCostAccount { get => _assetServiceCostAccount; set => Set(ref _assetServiceCostAccount, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _ownerCode;
-        public string OwnerCode { get { return _ownerCode; } set { _ownerCode = value; OnPropertyChanged(nameof(OwnerCode)); } }
+        public string OwnerCode { get => _ownerCode; set => Set(ref _ownerCode, value); }
         private string _customerDetails;
-        public string CustomerDetails { get { return _customerDetails; } set { _customerDetails = value; OnPropertyChanged(nameof(CustomerDetails)); } }
+        public string CustomerDetails { get => _customerDetails; set => Set(ref _customerDetails, value); }
         private string _ownerDetails;
-        public string OwnerDetails { get { return _ownerDetails; } set { _ownerDetails = value; OnPropertyChanged(nameof(OwnerDetails)); } }
+        public string OwnerDetails { get => _ownerDetails; set => Set(ref _ownerDetails, value); }
         private DateTime _createdDate;
-        public DateTime CreatedDate { get { return _createdDate; } set { _createdDate = value; OnPropertyChanged(nameof(CreatedDate)); } }
+        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private long _serviceableItemTypeId;
-        public long ServiceableItemTypeId { get { return _serviceableItemTypeId; } set { _serviceableItemTypeId = value; OnPropertyChanged(nameof(ServiceableItemTypeId)); } }
+        public long ServiceableItemTypeId { get => _serviceableItemTypeId; set => Set(ref _serviceableItemTypeId, value); }
         private string _serviceableItemDescription;
-        public string ServiceableItemDescription { get { return _serviceableItemDescription; } set { _serviceableItemDescription = value; OnPropertyChanged(nameof(ServiceableItemDescription)); } }
+        public string ServiceableItemDescription { get => _serviceableItemDescription; set => Set(ref _serviceableItemDescription, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private DateTime _lastServiceDate;
-        public DateTime LastServiceDate { get { return _lastServiceDate; } set { _lastServiceDate = value; OnPropertyChanged(nameof(LastServiceDate)); } }
+        public DateTime LastServiceDate { get => _lastServiceDate; set => Set(ref _lastServiceDate, value); }
         private DateTime _nextServiceDate;
-        public DateTime NextServiceDate { get { return _nextServiceDate; } set { _nextServiceDate = value; OnPropertyChanged(nameof(NextServiceDate)); } }
+        public DateTime NextServiceDate { get => _nextServiceDate; set => Set(ref _nextServiceDate, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _createdBy;
-        public string CreatedBy { get { return _createdBy; } set { _createdBy = value; OnPropertyChanged(nameof(CreatedBy)); } }
+        public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private string _serviceableItemImageList;
-        public string ServiceableItemImageList { get { return _serviceableItemImageList; } set { _serviceableItemImageList = value; OnPropertyChanged(nameof(ServiceableItemImageList)); } }
+        public string ServiceableItemImageList { get => _serviceableItemImageList; set => Set(ref _serviceableItemImageList, value); }
         private string _serviceableItemTypeCode;
-        public string ServiceableItemTypeCode { get { return _serviceableItemTypeCode; } set { _serviceableItemTypeCode = value; OnPropertyChanged(nameof(ServiceableItemTypeCode)); } }
+        public string ServiceableItemTypeCode { get => _serviceableItemTypeCode; set => Set(ref _serviceableItemTypeCode, value); }
         private string _assetDesc;
-        public string AssetDesc { get { return _assetDesc; } set { _assetDesc = value; OnPropertyChanged(nameof(AssetDesc)); } }
+        public string AssetDesc { get => _assetDesc; set => Set(ref _assetDesc, value); }
         private string _accountDescription;
-        public string AccountDescription { get { return _accountDescription; } set { _accountDescription = value; OnPropertyChanged(nameof(AccountDescription)); } }
+        public string AccountDescription { get => _accountDescription; set => Set(ref _accountDescription, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
     }
 
     public partial class SetLotNumberAllowEntity : BaseEntity
     {
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _lotNumber;
-        public string LotNumber { get { return _lotNumber; } set { _lotNumber = value; OnPropertyChanged(nameof(LotNumber)); } }
+        public string LotNumber { get => _lotNumber; set => Set(ref _lotNumber, value); }
         private string _pONumber;
-        public string PONumber { get { return _pONumber; } set { _pONumber = value; OnPropertyChanged(nameof(PONumber)); } }
+        public string PONumber { get => _pONumber; set => Set(ref _pONumber, value); }
     }
 
     public partial class SetSerialNumbersAlreadyExistsEntity : BaseEntity
     {
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private bool _isInvTransferOut;
-        public bool IsInvTransferOut { get { return _isInvTransferOut; } set { _isInvTransferOut = value; OnPropertyChanged(nameof(IsInvTransferOut)); } }
+        public bool IsInvTransferOut { get => _isInvTransferOut; set => Set(ref _isInvTransferOut, value); }
         private bool _isInventoryAdjIn;
-        public bool IsInventoryAdjIn { get { return _isInventoryAdjIn; } set { _isInventoryAdjIn = value; OnPropertyChanged(nameof(IsInventoryAdjIn)); } }
+        public bool IsInventoryAdjIn { get => _isInventoryAdjIn; set => Set(ref _isInventoryAdjIn, value); }
         private bool _isInventoryStockIn;
-        public bool IsInventoryStockIn { get { return _isInventoryStockIn; } set { _isInventoryStockIn = value; OnPropertyChanged(nameof(IsInventoryStockIn)); } }
+        public bool IsInventoryStockIn { get => _isInventoryStockIn; set => Set(ref _isInventoryStockIn, value); }
         private bool _isGRV;
-        public bool IsGRV { get { return _isGRV; } set { _isGRV = value; OnPropertyChanged(nameof(IsGRV)); } }
+        public bool IsGRV { get => _isGRV; set => Set(ref _isGRV, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private bool _isPosted;
-        public bool IsPosted { get { return _isPosted; } set { _isPosted = value; OnPropertyChanged(nameof(IsPosted)); } }
+        public bool IsPosted { get => _isPosted; set => Set(ref _isPosted, value); }
     }
 
     public partial class ShipmentDTPartialEntity : BaseEntity
     {
         private decimal _shipQuantity;
-        public decimal ShipQuantity { get { return _shipQuantity; } set { _shipQuantity = value; OnPropertyChanged(nameof(ShipQuantity)); } }
+        public decimal ShipQuantity { get => _shipQuantity; set => Set(ref _shipQuantity, value); }
         private string _invDocumentID;
-        public string InvDocumentID { get { return _invDocumentID; } set { _invDocumentID = value; OnPropertyChanged(nameof(InvDocumentID)); } }
+        public string InvDocumentID { get => _invDocumentID; set => Set(ref _invDocumentID, value); }
         private int _lineNumber;
-        public int LineNumber { get { return _lineNumber; } set { _lineNumber = value; OnPropertyChanged(nameof(LineNumber)); } }
+        public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
         private decimal _invRemQuantity;
-        public decimal InvRemQuantity { get { return _invRemQuantity; } set { _invRemQuantity = value; OnPropertyChanged(nameof(InvRemQuantity)); } }
+        public decimal InvRemQuantity { get => _invRemQuantity; set => Set(ref _invRemQuantity, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private decimal _invQuantity;
-        public decimal InvQuantity { get { return _invQuantity; } set { _invQuantity = value; OnPropertyChanged(nameof(InvQuantity)); } }
+        public decimal InvQuantity { get => _invQuantity; set => Set(ref _invQuantity, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _route;
-        public string Route { get { return _route; } set { _route = value; OnPropertyChanged(nameof(Route)); } }
+        public string Route { get => _route; set => Set(ref _route, value); }
         private decimal _priceEaInc;
-        public decimal PriceEaInc { get { return _priceEaInc; } set { _priceEaInc = value; OnPropertyChanged(nameof(PriceEaInc)); } }
+        public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private decimal _itemWeight;
-        public decimal ItemWeight { get { return _itemWeight; } set { _itemWeight = value; OnPropertyChanged(nameof(ItemWeight)); } }
+        public decimal ItemWeight { get => _itemWeight; set => Set(ref _itemWeight, value); }
         private int _sequenceNumber;
-        public int SequenceNumber { get { return _sequenceNumber; } set { _sequenceNumber = value; OnPropertyChanged(nameof(SequenceNumber)); } }
+        public int SequenceNumber { get => _sequenceNumber; set => Set(ref _sequenceNumber, value); }
     }
 
     public partial class ShipmentEnquiryEntity : BaseEntity
     {
         private string _documentID;
-        public string DocumentID { get { return _documentID; } set { _documentID = value; OnPropertyChanged(nameof(DocumentID)); } }
+        public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
     }
 
     public partial class ShipmentEntity : BaseEntity
     {
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _shipDocID;
-        public string ShipDocID { get { return _shipDocID; } set { _shipDocID = value; OnPropertyChanged(nameof(ShipDocID)); } }
+        public string ShipDocID { get => _shipDocID; set => Set(ref _shipDocID, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _trackingNo;
-        public string TrackingNo { get { return _trackingNo; } set { _trackingNo = value; OnPropertyChanged(nameof(TrackingNo)); } }
+        public string TrackingNo { get => _trackingNo; set => Set(ref _trackingNo, value); }
         private string _wayBillNo;
-        public string WayBillNo { get { return _wayBillNo; } set { _wayBillNo = value; OnPropertyChanged(nameof(WayBillNo)); } }
+        public string WayBillNo { get => _wayBillNo; set => Set(ref _wayBillNo, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _delVehicleCode;
-        public string DelVehicleCode { get { return _delVehicleCode; } set { _delVehicleCode = value; OnPropertyChanged(nameof(DelVehicleCode)); } }
+        public string DelVehicleCode { get => _delVehicleCode; set => Set(ref _delVehicleCode, value); }
         private string _delDriverCode;
-        public string DelDriverCode { get { return _delDriverCode; } set { _delDriverCode = value; OnPropertyChanged(nameof(DelDriverCode)); } }
+        public string DelDriverCode { get => _delDriverCode; set => Set(ref _delDriverCode, value); }
         private string _delRouteCode;
-        public string DelRouteCode { get { return _delRouteCode; } set { _delRouteCode = value; OnPropertyChanged(nameof(DelRouteCode)); } }
+        public string DelRouteCode { get => _delRouteCode; set => Set(ref _delRouteCode, value); }
         private decimal _volW;
-        public decimal VolW { get { return _volW; } set { _volW = value; OnPropertyChanged(nameof(VolW)); } }
+        public decimal VolW { get => _volW; set => Set(ref _volW, value); }
         private decimal _volH;
-        public decimal VolH { get { return _volH; } set { _volH = value; OnPropertyChanged(nameof(VolH)); } }
+        public decimal VolH { get => _volH; set => Set(ref _volH, value); }
         private decimal _volD;
-        public decimal VolD { get { return _volD; } set { _volD = value; OnPropertyChanged(nameof(VolD)); } }
+        public decimal VolD { get => _volD; set => Set(ref _volD, value); }
         private decimal _cuVol;
-        public decimal CuVol { get { return _cuVol; } set { _cuVol = value; OnPropertyChanged(nameof(CuVol)); } }
+        public decimal CuVol { get => _cuVol; set => Set(ref _cuVol, value); }
         private decimal _weight;
-        public decimal Weight { get { return _weight; } set { _weight = value; OnPropertyChanged(nameof(Weight)); } }
+        public decimal Weight { get => _weight; set => Set(ref _weight, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
     }
 
     public partial class ShipmentPartialEntity : BaseEntity
     {
         private long _nextDocNumber;
-        public long NextDocNumber { get { return _nextDocNumber; } set { _nextDocNumber = value; OnPropertyChanged(nameof(NextDocNumber)); } }
+        public long NextDocNumber { get => _nextDocNumber; set => Set(ref _nextDocNumber, value); }
         private bool _isAdjusting;
-        public bool IsAdjusting { get { return _isAdjusting; } set { _isAdjusting = value; OnPropertyChanged(nameof(IsAdjusting)); } }
+        public bool IsAdjusting { get => _isAdjusting; set => Set(ref _isAdjusting, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
-        public DateTime Required { get { return _required; } set { _required = value; OnPropertyChanged(nameof(Required)); } }
+        public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _soldTo;
-        public string SoldTo { get { return _soldTo; } set { _soldTo = value; OnPropertyChanged(nameof(SoldTo)); } }
+        public string SoldTo { get => _soldTo; set => Set(ref _soldTo, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _notes;
-        public string Notes { get { return _notes; } set { _notes = value; OnPropertyChanged(nameof(Notes)); } }
+        public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _trackingNo;
-        public string TrackingNo { get { return _trackingNo; } set { _trackingNo = value; OnPropertyChanged(nameof(TrackingNo)); } }
+        public string TrackingNo { get => _trackingNo; set => Set(ref _trackingNo, value); }
         private string _wayBillNo;
-        public string WayBillNo { get { return _wayBillNo; } set { _wayBillNo = value; OnPropertyChanged(nameof(WayBillNo)); } }
+        public string WayBillNo { get => _wayBillNo; set => Set(ref _wayBillNo, value); }
         private decimal _totalValue;
-        public decimal TotalValue { get { return _totalValue; } set { _totalValue = value; OnPropertyChanged(nameof(TotalValue)); } }
+        public decimal TotalValue { get => _totalValue; set => Set(ref _totalValue, value); }
         private int _width;
-        public int Width { get { return _width; } set { _width = value; OnPropertyChanged(nameof(Width)); } }
+        public int Width { get => _width; set => Set(ref _width, value); }
         private int _height;
-        public int Height { get { return _height; } set { _height = value; OnPropertyChanged(nameof(Height)); } }
+        public int Height { get => _height; set => Set(ref _height, value); }
         private string _depth;
-        public string Depth { get { return _depth; } set { _depth = value; OnPropertyChanged(nameof(Depth)); } }
+        public string Depth { get => _depth; set => Set(ref _depth, value); }
         private decimal _cubeVolume;
-        public decimal CubeVolume { get { return _cubeVolume; } set { _cubeVolume = value; OnPropertyChanged(nameof(CubeVolume)); } }
+        public decimal CubeVolume { get => _cubeVolume; set => Set(ref _cubeVolume, value); }
         private decimal _weight;
-        public decimal Weight { get { return _weight; } set { _weight = value; OnPropertyChanged(nameof(Weight)); } }
+        public decimal Weight { get => _weight; set => Set(ref _weight, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private bool _isCustomerMultiple;
-        public bool IsCustomerMultiple { get { return _isCustomerMultiple; } set { _isCustomerMultiple = value; OnPropertyChanged(nameof(IsCustomerMultiple)); } }
+        public bool IsCustomerMultiple { get => _isCustomerMultiple; set => Set(ref _isCustomerMultiple, value); }
         private string _deliveryRouteCode;
-        public string DeliveryRouteCode { get { return _deliveryRouteCode; } set { _deliveryRouteCode = value; OnPropertyChanged(nameof(DeliveryRouteCode)); } }
+        public string DeliveryRouteCode { get => _deliveryRouteCode; set => Set(ref _deliveryRouteCode, value); }
         private string _deliveryVehicleCode;
-        public string DeliveryVehicleCode { get { return _deliveryVehicleCode; } set { _deliveryVehicleCode = value; OnPropertyChanged(nameof(DeliveryVehicleCode)); } }
+        public string DeliveryVehicleCode { get => _deliveryVehicleCode; set => Set(ref _deliveryVehicleCode, value); }
         private string _deliveryDriverCode;
-        public string DeliveryDriverCode { get { return _deliveryDriverCode; } set { _deliveryDriverCode = value; OnPropertyChanged(nameof(DeliveryDriverCode)); } }
+        public string DeliveryDriverCode { get => _deliveryDriverCode; set => Set(ref _deliveryDriverCode, value); }
         private string _tempGuid;
-        public string TempGuid { get { return _tempGuid; } set { _tempGuid = value; OnPropertyChanged(nameof(TempGuid)); } }
+        public string TempGuid { get => _tempGuid; set => Set(ref _tempGuid, value); }
         private string _documentID;
-        public string DocumentID { get { return _documentID; } set { _documentID = value; OnPropertyChanged(nameof(DocumentID)); } }
+        public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
         private decimal _volumetricWeight;
-        public decimal VolumetricWeight { get { return _volumetricWeight; } set { _volumetricWeight = value; OnPropertyChanged(nameof(VolumetricWeight)); } }
+        public decimal VolumetricWeight { get => _volumetricWeight; set => Set(ref _volumetricWeight, value); }
         private decimal _factor;
-        public decimal Factor { get { return _factor; } set { _factor = value; OnPropertyChanged(nameof(Factor)); } }
+        public decimal Factor { get => _factor; set => Set(ref _factor, value); }
         private string _unitOfMeasure;
-        public string UnitOfMeasure { get { return _unitOfMeasure; } set { _unitOfMeasure = value; OnPropertyChanged(nameof(UnitOfMeasure)); } }
+        public string UnitOfMeasure { get => _unitOfMeasure; set => Set(ref _unitOfMeasure, value); }
         private string _shipmentDetailList;
-        public string ShipmentDetailList { get { return _shipmentDetailList; } set { _shipmentDetailList = value; OnPropertyChanged(nameof(ShipmentDetailList)); } }
+        public string ShipmentDetailList { get => _shipmentDetailList; set => Set(ref _shipmentDetailList, value); }
         private string _containerDetailList;
-        public string ContainerDetailList { get { return _containerDetailList; } set { _containerDetailList = value; OnPropertyChanged(nameof(ContainerDetailList)); } }
+        public string ContainerDetailList { get => _containerDetailList; set => Set(ref _containerDetailList, value); }
         private string _deliveryRouteDesc;
-        public string DeliveryRouteDesc { get { return _deliveryRouteDesc; } set { _deliveryRouteDesc = value; OnPropertyChanged(nameof(DeliveryRouteDesc)); } }
+        public string DeliveryRouteDesc { get => _deliveryRouteDesc; set => Set(ref _deliveryRouteDesc, value); }
         private string _deliveryVehicleDesc;
-        public string DeliveryVehicleDesc { get { return _deliveryVehicleDesc; } set { _deliveryVehicleDesc = value; OnPropertyChanged(nameof(DeliveryVehicleDesc)); } }
+        public string DeliveryVehicleDesc { get => _deliveryVehicleDesc; set => Set(ref _deliveryVehicleDesc, value); }
         private string _deliveryDriverDesc;
-        public string DeliveryDriverDesc { get { return _deliveryDriverDesc; } set { _deliveryDriverDesc = value; OnPropertyChanged(nameof(DeliveryDriverDesc)); } }
+        public string DeliveryDriverDesc { get => _deliveryDriverDesc; set => Set(ref _deliveryDriverDesc, value); }
     }
 
     public partial class ShipmentPickEntity : BaseEntity
     {
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private int _invoiceID;
-        public int InvoiceID { get { return _invoiceID; } set { _invoiceID = value; OnPropertyChanged(nameof(InvoiceID)); } }
+        public int InvoiceID { get => _invoiceID; set => Set(ref _invoiceID, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _shipTo;
-        public string ShipTo { get { return _shipTo; } set { _shipTo = value; OnPropertyChanged(nameof(ShipTo)); } }
+        public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
     }
 
     public partial class StatusResEntity : BaseEntity
@@ -2032,21 +2030,21 @@ namespace Palladium.Entities
     public partial class StatusTypesEntity : BaseEntity
     {
         private string _statusTypeCode;
-        public string StatusTypeCode { get { return _statusTypeCode; } set { _statusTypeCode = value; OnPropertyChanged(nameof(StatusTypeCode)); } }
+        public string StatusTypeCode { get => _statusTypeCode; set => Set(ref _statusTypeCode, value); }
         private string _statusTypeDesc;
-        public string StatusTypeDesc { get { return _statusTypeDesc; } set { _statusTypeDesc = value; OnPropertyChanged(nameof(StatusTypeDesc)); } }
+        public string StatusTypeDesc { get => _statusTypeDesc; set => Set(ref _statusTypeDesc, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 
     public partial class SubAssetEntity : BaseEntity
     {
         private string _subAssetCode;
-        public string SubAssetCode { get { return _subAssetCode; } set { _subAssetCode = value; OnPropertyChanged(nameof(SubAssetCode)); } }
+        public string SubAssetCode { get => _subAssetCode; set => Set(ref _subAssetCode, value); }
         private string _assetCode;
-        public string AssetCode { get { return _assetCode; } set { _assetCode = value; OnPropertyChanged(nameof(AssetCode)); } }
+        public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
     }
 
     public partial class SysGeneratedReportsEntity : BaseEntity
@@ -2056,35 +2054,35 @@ namespace Palladium.Entities
     public partial class TaxCodeEntity : BaseEntity
     {
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _validationCharacterType;
-        public int ValidationCharacterType { get { return _validationCharacterType; } set { _validationCharacterType = value; OnPropertyChanged(nameof(ValidationCharacterType)); } }
+        public int ValidationCharacterType { get => _validationCharacterType; set => Set(ref _validationCharacterType, value); }
         private string _displayName;
-        public string DisplayName { get { return _displayName; } set { _displayName = value; OnPropertyChanged(nameof(DisplayName)); } }
+        public string DisplayName { get => _displayName; set => Set(ref _displayName, value); }
         private int _maxLength;
-        public int MaxLength { get { return _maxLength; } set { _maxLength = value; OnPropertyChanged(nameof(MaxLength)); } }
+        public int MaxLength { get => _maxLength; set => Set(ref _maxLength, value); }
         private int _allowedJournalsCode;
-        public int AllowedJournalsCode { get { return _allowedJournalsCode; } set { _allowedJournalsCode = value; OnPropertyChanged(nameof(AllowedJournalsCode)); } }
+        public int AllowedJournalsCode { get => _allowedJournalsCode; set => Set(ref _allowedJournalsCode, value); }
         private int _minLength;
-        public int MinLength { get { return _minLength; } set { _minLength = value; OnPropertyChanged(nameof(MinLength)); } }
+        public int MinLength { get => _minLength; set => Set(ref _minLength, value); }
         private bool _isSetLength;
-        public bool IsSetLength { get { return _isSetLength; } set { _isSetLength = value; OnPropertyChanged(nameof(IsSetLength)); } }
+        public bool IsSetLength { get => _isSetLength; set => Set(ref _isSetLength, value); }
         private string _referenceLabel;
-        public string ReferenceLabel { get { return _referenceLabel; } set { _referenceLabel = value; OnPropertyChanged(nameof(ReferenceLabel)); } }
+        public string ReferenceLabel { get => _referenceLabel; set => Set(ref _referenceLabel, value); }
         private bool _isRequiresOrderNumber;
-        public bool IsRequiresOrderNumber { get { return _isRequiresOrderNumber; } set { _isRequiresOrderNumber = value; OnPropertyChanged(nameof(IsRequiresOrderNumber)); } }
+        public bool IsRequiresOrderNumber { get => _isRequiresOrderNumber; set => Set(ref _isRequiresOrderNumber, value); }
         private bool _isDefCustomer;
-        public bool IsDefCustomer { get { return _isDefCustomer; } set { _isDefCustomer = value; OnPropertyChanged(nameof(IsDefCustomer)); } }
+        public bool IsDefCustomer { get => _isDefCustomer; set => Set(ref _isDefCustomer, value); }
         private bool _isValidateCharacters;
-        public bool IsValidateCharacters { get { return _isValidateCharacters; } set { _isValidateCharacters = value; OnPropertyChanged(nameof(IsValidateCharacters)); } }
+        public bool IsValidateCharacters { get => _isValidateCharacters; set => Set(ref _isValidateCharacters, value); }
         private bool _isDefVendor;
-        public bool IsDefVendor { get { return _isDefVendor; } set { _isDefVendor = value; OnPropertyChanged(nameof(IsDefVendor)); } }
+        public bool IsDefVendor { get => _isDefVendor; set => Set(ref _isDefVendor, value); }
         private bool _isDefPayment;
-        public bool IsDefPayment { get { return _isDefPayment; } set { _isDefPayment = value; OnPropertyChanged(nameof(IsDefPayment)); } }
+        public bool IsDefPayment { get => _isDefPayment; set => Set(ref _isDefPayment, value); }
         private bool _isDefReceipt;
-        public bool IsDefReceipt { get { return _isDefReceipt; } set { _isDefReceipt = value; OnPropertyChanged(nameof(IsDefReceipt)); } }
+        public bool IsDefReceipt { get => _isDefReceipt; set => Set(ref _isDefReceipt, value); }
     }
 
     public partial class TaxCodeExtDefEntity : BaseEntity
@@ -2094,2224 +2092,2224 @@ namespace Palladium.Entities
     public partial class TaxCodeExtEntity : BaseEntity
     {
         private string _taxName;
-        public string TaxName { get { return _taxName; } set { _taxName = value; OnPropertyChanged(nameof(TaxName)); } }
+        public string TaxName { get => _taxName; set => Set(ref _taxName, value); }
         private decimal _rate;
-        public decimal Rate { get { return _rate; } set { _rate = value; OnPropertyChanged(nameof(Rate)); } }
+        public decimal Rate { get => _rate; set => Set(ref _rate, value); }
         private bool _isIncluded;
-        public bool IsIncluded { get { return _isIncluded; } set { _isIncluded = value; OnPropertyChanged(nameof(IsIncluded)); } }
+        public bool IsIncluded { get => _isIncluded; set => Set(ref _isIncluded, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private bool _isRefundable;
-        public bool IsRefundable { get { return _isRefundable; } set { _isRefundable = value; OnPropertyChanged(nameof(IsRefundable)); } }
+        public bool IsRefundable { get => _isRefundable; set => Set(ref _isRefundable, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
     }
 
     public partial class TaxCodeUpdateProcessSetEntity : BaseEntity
     {
         private int _option;
-        public int Option { get { return _option; } set { _option = value; OnPropertyChanged(nameof(Option)); } }
+        public int Option { get => _option; set => Set(ref _option, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private string _taxCodeFrom;
-        public string TaxCodeFrom { get { return _taxCodeFrom; } set { _taxCodeFrom = value; OnPropertyChanged(nameof(TaxCodeFrom)); } }
+        public string TaxCodeFrom { get => _taxCodeFrom; set => Set(ref _taxCodeFrom, value); }
         private string _taxCodeTo;
-        public string TaxCodeTo { get { return _taxCodeTo; } set { _taxCodeTo = value; OnPropertyChanged(nameof(TaxCodeTo)); } }
+        public string TaxCodeTo { get => _taxCodeTo; set => Set(ref _taxCodeTo, value); }
     }
 
     public partial class TaxCodesEntity : BaseEntity
     {
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _journals;
-        public string Journals { get { return _journals; } set { _journals = value; OnPropertyChanged(nameof(Journals)); } }
+        public string Journals { get => _journals; set => Set(ref _journals, value); }
         private string _taxName;
-        public string TaxName { get { return _taxName; } set { _taxName = value; OnPropertyChanged(nameof(TaxName)); } }
+        public string TaxName { get => _taxName; set => Set(ref _taxName, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private decimal _rate;
-        public decimal Rate { get { return _rate; } set { _rate = value; OnPropertyChanged(nameof(Rate)); } }
+        public decimal Rate { get => _rate; set => Set(ref _rate, value); }
         private bool _included;
-        public bool Included { get { return _included; } set { _included = value; OnPropertyChanged(nameof(Included)); } }
+        public bool Included { get => _included; set => Set(ref _included, value); }
         private bool _refundable;
-        public bool Refundable { get { return _refundable; } set { _refundable = value; OnPropertyChanged(nameof(Refundable)); } }
+        public bool Refundable { get => _refundable; set => Set(ref _refundable, value); }
     }
 
     public partial class TaxDefEntity : BaseEntity
     {
         private string _taxName;
-        public string TaxName { get { return _taxName; } set { _taxName = value; OnPropertyChanged(nameof(TaxName)); } }
+        public string TaxName { get => _taxName; set => Set(ref _taxName, value); }
         private string _purchaseAccountNo;
-        public string PurchaseAccountNo { get { return _purchaseAccountNo; } set { _purchaseAccountNo = value; OnPropertyChanged(nameof(PurchaseAccountNo)); } }
+        public string PurchaseAccountNo { get => _purchaseAccountNo; set => Set(ref _purchaseAccountNo, value); }
         private string _purchaseAccountName;
-        public string PurchaseAccountName { get { return _purchaseAccountName; } set { _purchaseAccountName = value; OnPropertyChanged(nameof(PurchaseAccountName)); } }
+        public string PurchaseAccountName { get => _purchaseAccountName; set => Set(ref _purchaseAccountName, value); }
         private string _salesAccountNo;
-        public string SalesAccountNo { get { return _salesAccountNo; } set { _salesAccountNo = value; OnPropertyChanged(nameof(SalesAccountNo)); } }
+        public string SalesAccountNo { get => _salesAccountNo; set => Set(ref _salesAccountNo, value); }
         private string _salesAccountName;
-        public string SalesAccountName { get { return _salesAccountName; } set { _salesAccountName = value; OnPropertyChanged(nameof(SalesAccountName)); } }
+        public string SalesAccountName { get => _salesAccountName; set => Set(ref _salesAccountName, value); }
     }
 
     public partial class TaxLineEntity : BaseEntity
     {
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private decimal _taxAmount;
-        public decimal TaxAmount { get { return _taxAmount; } set { _taxAmount = value; OnPropertyChanged(nameof(TaxAmount)); } }
+        public decimal TaxAmount { get => _taxAmount; set => Set(ref _taxAmount, value); }
         private bool _isItemExempt;
-        public bool IsItemExempt { get { return _isItemExempt; } set { _isItemExempt = value; OnPropertyChanged(nameof(IsItemExempt)); } }
+        public bool IsItemExempt { get => _isItemExempt; set => Set(ref _isItemExempt, value); }
         private bool _isSourceExempt;
-        public bool IsSourceExempt { get { return _isSourceExempt; } set { _isSourceExempt = value; OnPropertyChanged(nameof(IsSourceExempt)); } }
+        public bool IsSourceExempt { get => _isSourceExempt; set => Set(ref _isSourceExempt, value); }
         private string _taxAuthorities;
-        public string TaxAuthorities { get { return _taxAuthorities; } set { _taxAuthorities = value; OnPropertyChanged(nameof(TaxAuthorities)); } }
+        public string TaxAuthorities { get => _taxAuthorities; set => Set(ref _taxAuthorities, value); }
         private decimal _rate;
-        public decimal Rate { get { return _rate; } set { _rate = value; OnPropertyChanged(nameof(Rate)); } }
+        public decimal Rate { get => _rate; set => Set(ref _rate, value); }
         private bool _isIncluded;
-        public bool IsIncluded { get { return _isIncluded; } set { _isIncluded = value; OnPropertyChanged(nameof(IsIncluded)); } }
+        public bool IsIncluded { get => _isIncluded; set => Set(ref _isIncluded, value); }
     }
 
     public partial class TenderTypeGridData : BaseEntity
     {
         private string _focusedColumn;
-        public string FocusedColumn { get { return _focusedColumn; } set { _focusedColumn = value; OnPropertyChanged(nameof(FocusedColumn)); } }
+        public string FocusedColumn { get => _focusedColumn; set => Set(ref _focusedColumn, value); }
     }
 
     public partial class TenderTypesEntity : BaseEntity
     {
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private decimal _methodAmount;
-        public decimal MethodAmount { get { return _methodAmount; } set { _methodAmount = value; OnPropertyChanged(nameof(MethodAmount)); } }
+        public decimal MethodAmount { get => _methodAmount; set => Set(ref _methodAmount, value); }
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private int _fEFTTransaction;
-        public int FEFTTransaction { get { return _fEFTTransaction; } set { _fEFTTransaction = value; OnPropertyChanged(nameof(FEFTTransaction)); } }
+        public int FEFTTransaction { get => _fEFTTransaction; set => Set(ref _fEFTTransaction, value); }
         private string _displayOrder;
-        public string DisplayOrder { get { return _displayOrder; } set { _displayOrder = value; OnPropertyChanged(nameof(DisplayOrder)); } }
+        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private string _iPAddress;
-        public string IPAddress { get { return _iPAddress; } set { _iPAddress = value; OnPropertyChanged(nameof(IPAddress)); } }
+        public string IPAddress { get => _iPAddress; set => Set(ref _iPAddress, value); }
         private bool _isCashGuardIntegration;
-        public bool IsCashGuardIntegration { get { return _isCashGuardIntegration; } set { _isCashGuardIntegration = value; OnPropertyChanged(nameof(IsCashGuardIntegration)); } }
+        public bool IsCashGuardIntegration { get => _isCashGuardIntegration; set => Set(ref _isCashGuardIntegration, value); }
         private bool _isAccount;
-        public bool IsAccount { get { return _isAccount; } set { _isAccount = value; OnPropertyChanged(nameof(IsAccount)); } }
+        public bool IsAccount { get => _isAccount; set => Set(ref _isAccount, value); }
         private string _merchantId;
-        public string MerchantId { get { return _merchantId; } set { _merchantId = value; OnPropertyChanged(nameof(MerchantId)); } }
+        public string MerchantId { get => _merchantId; set => Set(ref _merchantId, value); }
         private string _methodAccount;
-        public string MethodAccount { get { return _methodAccount; } set { _methodAccount = value; OnPropertyChanged(nameof(MethodAccount)); } }
+        public string MethodAccount { get => _methodAccount; set => Set(ref _methodAccount, value); }
         private string _tradeRootServer;
-        public string TradeRootServer { get { return _tradeRootServer; } set { _tradeRootServer = value; OnPropertyChanged(nameof(TradeRootServer)); } }
+        public string TradeRootServer { get => _tradeRootServer; set => Set(ref _tradeRootServer, value); }
         private bool _isEFTIntegration;
-        public bool IsEFTIntegration { get { return _isEFTIntegration; } set { _isEFTIntegration = value; OnPropertyChanged(nameof(IsEFTIntegration)); } }
+        public bool IsEFTIntegration { get => _isEFTIntegration; set => Set(ref _isEFTIntegration, value); }
         private bool _inActive;
-        public bool InActive { get { return _inActive; } set { _inActive = value; OnPropertyChanged(nameof(InActive)); } }
+        public bool InActive { get => _inActive; set => Set(ref _inActive, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _mGAServerUrl;
-        public string MGAServerUrl { get { return _mGAServerUrl; } set { _mGAServerUrl = value; OnPropertyChanged(nameof(MGAServerUrl)); } }
+        public string MGAServerUrl { get => _mGAServerUrl; set => Set(ref _mGAServerUrl, value); }
         private decimal _exchangeValue;
-        public decimal ExchangeValue { get { return _exchangeValue; } set { _exchangeValue = value; OnPropertyChanged(nameof(ExchangeValue)); } }
+        public decimal ExchangeValue { get => _exchangeValue; set => Set(ref _exchangeValue, value); }
         private string _mGAUsername;
-        public string MGAUsername { get { return _mGAUsername; } set { _mGAUsername = value; OnPropertyChanged(nameof(MGAUsername)); } }
+        public string MGAUsername { get => _mGAUsername; set => Set(ref _mGAUsername, value); }
         private string _mGAPassword;
-        public string MGAPassword { get { return _mGAPassword; } set { _mGAPassword = value; OnPropertyChanged(nameof(MGAPassword)); } }
+        public string MGAPassword { get => _mGAPassword; set => Set(ref _mGAPassword, value); }
         private bool _isCash;
-        public bool IsCash { get { return _isCash; } set { _isCash = value; OnPropertyChanged(nameof(IsCash)); } }
+        public bool IsCash { get => _isCash; set => Set(ref _isCash, value); }
         private bool _isFEFTIntegration;
-        public bool IsFEFTIntegration { get { return _isFEFTIntegration; } set { _isFEFTIntegration = value; OnPropertyChanged(nameof(IsFEFTIntegration)); } }
+        public bool IsFEFTIntegration { get => _isFEFTIntegration; set => Set(ref _isFEFTIntegration, value); }
         private bool _isMGAIntegration;
-        public bool IsMGAIntegration { get { return _isMGAIntegration; } set { _isMGAIntegration = value; OnPropertyChanged(nameof(IsMGAIntegration)); } }
+        public bool IsMGAIntegration { get => _isMGAIntegration; set => Set(ref _isMGAIntegration, value); }
         private bool _isForeignTenderType;
-        public bool IsForeignTenderType { get { return _isForeignTenderType; } set { _isForeignTenderType = value; OnPropertyChanged(nameof(IsForeignTenderType)); } }
+        public bool IsForeignTenderType { get => _isForeignTenderType; set => Set(ref _isForeignTenderType, value); }
         private int _portNumber;
-        public int PortNumber { get { return _portNumber; } set { _portNumber = value; OnPropertyChanged(nameof(PortNumber)); } }
+        public int PortNumber { get => _portNumber; set => Set(ref _portNumber, value); }
         private bool _isCashbookIntegration;
-        public bool IsCashbookIntegration { get { return _isCashbookIntegration; } set { _isCashbookIntegration = value; OnPropertyChanged(nameof(IsCashbookIntegration)); } }
+        public bool IsCashbookIntegration { get => _isCashbookIntegration; set => Set(ref _isCashbookIntegration, value); }
         private string _serverUrl;
-        public string ServerUrl { get { return _serverUrl; } set { _serverUrl = value; OnPropertyChanged(nameof(ServerUrl)); } }
+        public string ServerUrl { get => _serverUrl; set => Set(ref _serverUrl, value); }
         private string _pEDIdList;
-        public string PEDIdList { get { return _pEDIdList; } set { _pEDIdList = value; OnPropertyChanged(nameof(PEDIdList)); } }
+        public string PEDIdList { get => _pEDIdList; set => Set(ref _pEDIdList, value); }
         private bool _onAccount;
-        public bool OnAccount { get { return _onAccount; } set { _onAccount = value; OnPropertyChanged(nameof(OnAccount)); } }
+        public bool OnAccount { get => _onAccount; set => Set(ref _onAccount, value); }
         private decimal _methodAmountF;
-        public decimal MethodAmountF { get { return _methodAmountF; } set { _methodAmountF = value; OnPropertyChanged(nameof(MethodAmountF)); } }
+        public decimal MethodAmountF { get => _methodAmountF; set => Set(ref _methodAmountF, value); }
         private string _currencyCode;
-        public string CurrencyCode { get { return _currencyCode; } set { _currencyCode = value; OnPropertyChanged(nameof(CurrencyCode)); } }
+        public string CurrencyCode { get => _currencyCode; set => Set(ref _currencyCode, value); }
         private bool _isFEFTPrintMerchantCopy;
-        public bool IsFEFTPrintMerchantCopy { get { return _isFEFTPrintMerchantCopy; } set { _isFEFTPrintMerchantCopy = value; OnPropertyChanged(nameof(IsFEFTPrintMerchantCopy)); } }
+        public bool IsFEFTPrintMerchantCopy { get => _isFEFTPrintMerchantCopy; set => Set(ref _isFEFTPrintMerchantCopy, value); }
         private string _fEFTMerchantId;
-        public string FEFTMerchantId { get { return _fEFTMerchantId; } set { _fEFTMerchantId = value; OnPropertyChanged(nameof(FEFTMerchantId)); } }
+        public string FEFTMerchantId { get => _fEFTMerchantId; set => Set(ref _fEFTMerchantId, value); }
         private bool _isPrintMerchantCopy;
-        public bool IsPrintMerchantCopy { get { return _isPrintMerchantCopy; } set { _isPrintMerchantCopy = value; OnPropertyChanged(nameof(IsPrintMerchantCopy)); } }
+        public bool IsPrintMerchantCopy { get => _isPrintMerchantCopy; set => Set(ref _isPrintMerchantCopy, value); }
         private bool _isOpenCashDrawer;
-        public bool IsOpenCashDrawer { get { return _isOpenCashDrawer; } set { _isOpenCashDrawer = value; OnPropertyChanged(nameof(IsOpenCashDrawer)); } }
+        public bool IsOpenCashDrawer { get => _isOpenCashDrawer; set => Set(ref _isOpenCashDrawer, value); }
         private bool _isFEFTMobileNumberRequired;
-        public bool IsFEFTMobileNumberRequired { get { return _isFEFTMobileNumberRequired; } set { _isFEFTMobileNumberRequired = value; OnPropertyChanged(nameof(IsFEFTMobileNumberRequired)); } }
+        public bool IsFEFTMobileNumberRequired { get => _isFEFTMobileNumberRequired; set => Set(ref _isFEFTMobileNumberRequired, value); }
         private bool _isSalesInvoice;
-        public bool IsSalesInvoice { get { return _isSalesInvoice; } set { _isSalesInvoice = value; OnPropertyChanged(nameof(IsSalesInvoice)); } }
+        public bool IsSalesInvoice { get => _isSalesInvoice; set => Set(ref _isSalesInvoice, value); }
         private bool _isLayBy;
-        public bool IsLayBy { get { return _isLayBy; } set { _isLayBy = value; OnPropertyChanged(nameof(IsLayBy)); } }
+        public bool IsLayBy { get => _isLayBy; set => Set(ref _isLayBy, value); }
         private int _eFTPort;
-        public int EFTPort { get { return _eFTPort; } set { _eFTPort = value; OnPropertyChanged(nameof(EFTPort)); } }
+        public int EFTPort { get => _eFTPort; set => Set(ref _eFTPort, value); }
         private int _timeoutPeriod;
-        public int TimeoutPeriod { get { return _timeoutPeriod; } set { _timeoutPeriod = value; OnPropertyChanged(nameof(TimeoutPeriod)); } }
+        public int TimeoutPeriod { get => _timeoutPeriod; set => Set(ref _timeoutPeriod, value); }
         private string _methodAmountFormatted;
-        public string MethodAmountFormatted { get { return _methodAmountFormatted; } set { _methodAmountFormatted = value; OnPropertyChanged(nameof(MethodAmountFormatted)); } }
+        public string MethodAmountFormatted { get => _methodAmountFormatted; set => Set(ref _methodAmountFormatted, value); }
         private bool _isTextEditEnabled;
-        public bool IsTextEditEnabled { get { return _isTextEditEnabled; } set { _isTextEditEnabled = value; OnPropertyChanged(nameof(IsTextEditEnabled)); } }
+        public bool IsTextEditEnabled { get => _isTextEditEnabled; set => Set(ref _isTextEditEnabled, value); }
         private bool _isPOS;
-        public bool IsPOS { get { return _isPOS; } set { _isPOS = value; OnPropertyChanged(nameof(IsPOS)); } }
+        public bool IsPOS { get => _isPOS; set => Set(ref _isPOS, value); }
         private string _accountDesc;
-        public string AccountDesc { get { return _accountDesc; } set { _accountDesc = value; OnPropertyChanged(nameof(AccountDesc)); } }
+        public string AccountDesc { get => _accountDesc; set => Set(ref _accountDesc, value); }
         private string _methodReference;
-        public string MethodReference { get { return _methodReference; } set { _methodReference = value; OnPropertyChanged(nameof(MethodReference)); } }
+        public string MethodReference { get => _methodReference; set => Set(ref _methodReference, value); }
         private int _methodDisplayOrder;
-        public int MethodDisplayOrder { get { return _methodDisplayOrder; } set { _methodDisplayOrder = value; OnPropertyChanged(nameof(MethodDisplayOrder)); } }
+        public int MethodDisplayOrder { get => _methodDisplayOrder; set => Set(ref _methodDisplayOrder, value); }
         private bool _isMannualTransection;
-        public bool IsMannualTransection { get { return _isMannualTransection; } set { _isMannualTransection = value; OnPropertyChanged(nameof(IsMannualTransection)); } }
+        public bool IsMannualTransection { get => _isMannualTransection; set => Set(ref _isMannualTransection, value); }
         private string _tenderName;
-        public string TenderName { get { return _tenderName; } set { _tenderName = value; OnPropertyChanged(nameof(TenderName)); } }
+        public string TenderName { get => _tenderName; set => Set(ref _tenderName, value); }
     }
 
     public partial class TermEntity : BaseEntity
     {
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private byte _statCalculated;
-        public byte StatCalculated { get { return _statCalculated; } set { _statCalculated = value; OnPropertyChanged(nameof(StatCalculated)); } }
+        public byte StatCalculated { get => _statCalculated; set => Set(ref _statCalculated, value); }
         private byte _allowedIn;
-        public byte AllowedIn { get { return _allowedIn; } set { _allowedIn = value; OnPropertyChanged(nameof(AllowedIn)); } }
+        public byte AllowedIn { get => _allowedIn; set => Set(ref _allowedIn, value); }
         private int _settleDays;
-        public int SettleDays { get { return _settleDays; } set { _settleDays = value; OnPropertyChanged(nameof(SettleDays)); } }
+        public int SettleDays { get => _settleDays; set => Set(ref _settleDays, value); }
         private int _termType;
-        public int TermType { get { return _termType; } set { _termType = value; OnPropertyChanged(nameof(TermType)); } }
+        public int TermType { get => _termType; set => Set(ref _termType, value); }
         private int _netDue;
-        public int NetDue { get { return _netDue; } set { _netDue = value; OnPropertyChanged(nameof(NetDue)); } }
+        public int NetDue { get => _netDue; set => Set(ref _netDue, value); }
         private decimal _settleDisc;
-        public decimal SettleDisc { get { return _settleDisc; } set { _settleDisc = value; OnPropertyChanged(nameof(SettleDisc)); } }
+        public decimal SettleDisc { get => _settleDisc; set => Set(ref _settleDisc, value); }
         private int _iSMonths;
-        public int ISMonths { get { return _iSMonths; } set { _iSMonths = value; OnPropertyChanged(nameof(ISMonths)); } }
+        public int ISMonths { get => _iSMonths; set => Set(ref _iSMonths, value); }
         private byte _netCalcBy;
-        public byte NetCalcBy { get { return _netCalcBy; } set { _netCalcBy = value; OnPropertyChanged(nameof(NetCalcBy)); } }
+        public byte NetCalcBy { get => _netCalcBy; set => Set(ref _netCalcBy, value); }
         private byte _settleCalcBy;
-        public byte SettleCalcBy { get { return _settleCalcBy; } set { _settleCalcBy = value; OnPropertyChanged(nameof(SettleCalcBy)); } }
+        public byte SettleCalcBy { get => _settleCalcBy; set => Set(ref _settleCalcBy, value); }
         private int _calCalcBy;
-        public int CalCalcBy { get { return _calCalcBy; } set { _calCalcBy = value; OnPropertyChanged(nameof(CalCalcBy)); } }
+        public int CalCalcBy { get => _calCalcBy; set => Set(ref _calCalcBy, value); }
         private bool _defCustomers;
-        public bool DefCustomers { get { return _defCustomers; } set { _defCustomers = value; OnPropertyChanged(nameof(DefCustomers)); } }
+        public bool DefCustomers { get => _defCustomers; set => Set(ref _defCustomers, value); }
         private bool _cOD;
-        public bool COD { get { return _cOD; } set { _cOD = value; OnPropertyChanged(nameof(COD)); } }
+        public bool COD { get => _cOD; set => Set(ref _cOD, value); }
         private bool _defVendors;
-        public bool DefVendors { get { return _defVendors; } set { _defVendors = value; OnPropertyChanged(nameof(DefVendors)); } }
+        public bool DefVendors { get => _defVendors; set => Set(ref _defVendors, value); }
         private bool _isHP;
-        public bool IsHP { get { return _isHP; } set { _isHP = value; OnPropertyChanged(nameof(IsHP)); } }
+        public bool IsHP { get => _isHP; set => Set(ref _isHP, value); }
         private string _dayNo;
-        public string DayNo { get { return _dayNo; } set { _dayNo = value; OnPropertyChanged(nameof(DayNo)); } }
+        public string DayNo { get => _dayNo; set => Set(ref _dayNo, value); }
         private string _month1;
-        public string Month1 { get { return _month1; } set { _month1 = value; OnPropertyChanged(nameof(Month1)); } }
+        public string Month1 { get => _month1; set => Set(ref _month1, value); }
         private string _descript;
-        public string Descript { get { return _descript; } set { _descript = value; OnPropertyChanged(nameof(Descript)); } }
+        public string Descript { get => _descript; set => Set(ref _descript, value); }
     }
 
     public partial class TermPickerEntity : BaseEntity
     {
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private byte _allowedIn;
-        public byte AllowedIn { get { return _allowedIn; } set { _allowedIn = value; OnPropertyChanged(nameof(AllowedIn)); } }
+        public byte AllowedIn { get => _allowedIn; set => Set(ref _allowedIn, value); }
     }
 
     public partial class TerminalSetupEntity : BaseEntity
     {
         private int _terminalId;
-        public int TerminalId { get { return _terminalId; } set { _terminalId = value; OnPropertyChanged(nameof(TerminalId)); } }
+        public int TerminalId { get => _terminalId; set => Set(ref _terminalId, value); }
         private string _serverName;
-        public string ServerName { get { return _serverName; } set { _serverName = value; OnPropertyChanged(nameof(ServerName)); } }
+        public string ServerName { get => _serverName; set => Set(ref _serverName, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _password;
-        public string Password { get { return _password; } set { _password = value; OnPropertyChanged(nameof(Password)); } }
+        public string Password { get => _password; set => Set(ref _password, value); }
         private string _terminalCode;
-        public string TerminalCode { get { return _terminalCode; } set { _terminalCode = value; OnPropertyChanged(nameof(TerminalCode)); } }
+        public string TerminalCode { get => _terminalCode; set => Set(ref _terminalCode, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 
     public partial class TradeDiscTrackingEntity : BaseEntity
     {
         private Guid _matrixID;
-        public Guid MatrixID { get { return _matrixID; } set { _matrixID = value; OnPropertyChanged(nameof(MatrixID)); } }
+        public Guid MatrixID { get => _matrixID; set => Set(ref _matrixID, value); }
         private string _matrixType;
-        public string MatrixType { get { return _matrixType; } set { _matrixType = value; OnPropertyChanged(nameof(MatrixType)); } }
+        public string MatrixType { get => _matrixType; set => Set(ref _matrixType, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private int _discValueFrom;
-        public int DiscValueFrom { get { return _discValueFrom; } set { _discValueFrom = value; OnPropertyChanged(nameof(DiscValueFrom)); } }
+        public int DiscValueFrom { get => _discValueFrom; set => Set(ref _discValueFrom, value); }
         private int _discValueTo;
-        public int DiscValueTo { get { return _discValueTo; } set { _discValueTo = value; OnPropertyChanged(nameof(DiscValueTo)); } }
+        public int DiscValueTo { get => _discValueTo; set => Set(ref _discValueTo, value); }
         private string _valueFrom;
-        public string ValueFrom { get { return _valueFrom; } set { _valueFrom = value; OnPropertyChanged(nameof(ValueFrom)); } }
+        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
         private string _valueTo;
-        public string ValueTo { get { return _valueTo; } set { _valueTo = value; OnPropertyChanged(nameof(ValueTo)); } }
+        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
     }
 
     public partial class TradeDiscountInv : BaseEntity
     {
         private Guid _matrixID;
-        public Guid MatrixID { get { return _matrixID; } set { _matrixID = value; OnPropertyChanged(nameof(MatrixID)); } }
+        public Guid MatrixID { get => _matrixID; set => Set(ref _matrixID, value); }
         private string _valueFrom;
-        public string ValueFrom { get { return _valueFrom; } set { _valueFrom = value; OnPropertyChanged(nameof(ValueFrom)); } }
+        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
         private string _valueTo;
-        public string ValueTo { get { return _valueTo; } set { _valueTo = value; OnPropertyChanged(nameof(ValueTo)); } }
+        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private string _oldValueFrom;
-        public string OldValueFrom { get { return _oldValueFrom; } set { _oldValueFrom = value; OnPropertyChanged(nameof(OldValueFrom)); } }
+        public string OldValueFrom { get => _oldValueFrom; set => Set(ref _oldValueFrom, value); }
         private string _oldValueTo;
-        public string OldValueTo { get { return _oldValueTo; } set { _oldValueTo = value; OnPropertyChanged(nameof(OldValueTo)); } }
+        public string OldValueTo { get => _oldValueTo; set => Set(ref _oldValueTo, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _oldDiscPerc;
-        public string OldDiscPerc { get { return _oldDiscPerc; } set { _oldDiscPerc = value; OnPropertyChanged(nameof(OldDiscPerc)); } }
+        public string OldDiscPerc { get => _oldDiscPerc; set => Set(ref _oldDiscPerc, value); }
         private bool _select;
-        public bool Select { get { return _select; } set { _select = value; OnPropertyChanged(nameof(Select)); } }
+        public bool Select { get => _select; set => Set(ref _select, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _partNumberInv;
-        public string PartNumberInv { get { return _partNumberInv; } set { _partNumberInv = value; OnPropertyChanged(nameof(PartNumberInv)); } }
+        public string PartNumberInv { get => _partNumberInv; set => Set(ref _partNumberInv, value); }
         private string _typeInv;
-        public string TypeInv { get { return _typeInv; } set { _typeInv = value; OnPropertyChanged(nameof(TypeInv)); } }
+        public string TypeInv { get => _typeInv; set => Set(ref _typeInv, value); }
         private decimal _typeValue;
-        public decimal TypeValue { get { return _typeValue; } set { _typeValue = value; OnPropertyChanged(nameof(TypeValue)); } }
+        public decimal TypeValue { get => _typeValue; set => Set(ref _typeValue, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
         private int _count;
-        public int Count { get { return _count; } set { _count = value; OnPropertyChanged(nameof(Count)); } }
+        public int Count { get => _count; set => Set(ref _count, value); }
     }
 
     public partial class TradeDiscountMatrixEntity : BaseEntity
     {
         private string _matrixType;
-        public string MatrixType { get { return _matrixType; } set { _matrixType = value; OnPropertyChanged(nameof(MatrixType)); } }
+        public string MatrixType { get => _matrixType; set => Set(ref _matrixType, value); }
         private TradeDiscountMatrixTypesEntity _tradeDiscountMatrixTypes;
-        public TradeDiscountMatrixTypesEntity TradeDiscountMatrixTypes { get { return _tradeDiscountMatrixTypes; } set { _tradeDiscountMatrixTypes = value; OnPropertyChanged(nameof(TradeDiscountMatrixTypes)); } }
+        public TradeDiscountMatrixTypesEntity TradeDiscountMatrixTypes { get => _tradeDiscountMatrixTypes; set => Set(ref _tradeDiscountMatrixTypes, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private bool _applyDisc;
-        public bool ApplyDisc { get { return _applyDisc; } set { _applyDisc = value; OnPropertyChanged(nameof(ApplyDisc)); } }
+        public bool ApplyDisc { get => _applyDisc; set => Set(ref _applyDisc, value); }
         private List<TradeDiscTrackingEntity> _tracking;
-        public List<TradeDiscTrackingEntity> Tracking { get { return _tracking; } set { _tracking = value; OnPropertyChanged(nameof(Tracking)); } }
+        public List<TradeDiscTrackingEntity> Tracking { get => _tracking; set => Set(ref _tracking, value); }
         private List<TradeDiscountMatrixTypeDTEntity> _matrixTypesDT;
-        public List<TradeDiscountMatrixTypeDTEntity> MatrixTypesDT { get { return _matrixTypesDT; } set { _matrixTypesDT = value; OnPropertyChanged(nameof(MatrixTypesDT)); } }
+        public List<TradeDiscountMatrixTypeDTEntity> MatrixTypesDT { get => _matrixTypesDT; set => Set(ref _matrixTypesDT, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _oldMatrixType;
-        public string OldMatrixType { get { return _oldMatrixType; } set { _oldMatrixType = value; OnPropertyChanged(nameof(OldMatrixType)); } }
+        public string OldMatrixType { get => _oldMatrixType; set => Set(ref _oldMatrixType, value); }
     }
 
     public partial class TradeDiscountMatrixTypeDTEntity : BaseEntity
     {
         private Guid _matrixID;
-        public Guid MatrixID { get { return _matrixID; } set { _matrixID = value; OnPropertyChanged(nameof(MatrixID)); } }
+        public Guid MatrixID { get => _matrixID; set => Set(ref _matrixID, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _valueFrom;
-        public string ValueFrom { get { return _valueFrom; } set { _valueFrom = value; OnPropertyChanged(nameof(ValueFrom)); } }
+        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
         private string _valueTo;
-        public string ValueTo { get { return _valueTo; } set { _valueTo = value; OnPropertyChanged(nameof(ValueTo)); } }
+        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
     }
 
     public partial class TradeDiscountMatrixTypesEntity : BaseEntity
     {
         private DateTime? _startDate;
-        public DateTime? StartDate { get { return _startDate; } set { _startDate = value; OnPropertyChanged(nameof(StartDate)); } }
+        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private Guid _matrixID;
-        public Guid MatrixID { get { return _matrixID; } set { _matrixID = value; OnPropertyChanged(nameof(MatrixID)); } }
+        public Guid MatrixID { get => _matrixID; set => Set(ref _matrixID, value); }
         private DateTime? _finishDate;
-        public DateTime? FinishDate { get { return _finishDate; } set { _finishDate = value; OnPropertyChanged(nameof(FinishDate)); } }
+        public DateTime? FinishDate { get => _finishDate; set => Set(ref _finishDate, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _matrixType;
-        public string MatrixType { get { return _matrixType; } set { _matrixType = value; OnPropertyChanged(nameof(MatrixType)); } }
+        public string MatrixType { get => _matrixType; set => Set(ref _matrixType, value); }
     }
 
     public partial class TreeViewEntity : BaseEntity
     {
         private bool _isChecked;
-        public bool IsChecked { get { return _isChecked; } set { _isChecked = value; OnPropertyChanged(nameof(IsChecked)); } }
+        public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private int _level;
-        public int Level { get { return _level; } set { _level = value; OnPropertyChanged(nameof(Level)); } }
+        public int Level { get => _level; set => Set(ref _level, value); }
         private string _title;
-        public string Title { get { return _title; } set { _title = value; OnPropertyChanged(nameof(Title)); } }
+        public string Title { get => _title; set => Set(ref _title, value); }
         private string _displayOrder;
-        public string DisplayOrder { get { return _displayOrder; } set { _displayOrder = value; OnPropertyChanged(nameof(DisplayOrder)); } }
+        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private string _tabName;
-        public string TabName { get { return _tabName; } set { _tabName = value; OnPropertyChanged(nameof(TabName)); } }
+        public string TabName { get => _tabName; set => Set(ref _tabName, value); }
         private bool _customCube;
-        public bool CustomCube { get { return _customCube; } set { _customCube = value; OnPropertyChanged(nameof(CustomCube)); } }
+        public bool CustomCube { get => _customCube; set => Set(ref _customCube, value); }
         private int _parentId;
-        public int ParentId { get { return _parentId; } set { _parentId = value; OnPropertyChanged(nameof(ParentId)); } }
+        public int ParentId { get => _parentId; set => Set(ref _parentId, value); }
         private string _group;
-        public string Group { get { return _group; } set { _group = value; OnPropertyChanged(nameof(Group)); } }
+        public string Group { get => _group; set => Set(ref _group, value); }
     }
 
     public partial class UpdateCustTranDTEntity : BaseEntity
     {
         private long _cRCustTrID;
-        public long CRCustTrID { get { return _cRCustTrID; } set { _cRCustTrID = value; OnPropertyChanged(nameof(CRCustTrID)); } }
+        public long CRCustTrID { get => _cRCustTrID; set => Set(ref _cRCustTrID, value); }
         private string _creditRequestDocId;
-        public string CreditRequestDocId { get { return _creditRequestDocId; } set { _creditRequestDocId = value; OnPropertyChanged(nameof(CreditRequestDocId)); } }
+        public string CreditRequestDocId { get => _creditRequestDocId; set => Set(ref _creditRequestDocId, value); }
         private string _creditRequestRefId;
-        public string CreditRequestRefId { get { return _creditRequestRefId; } set { _creditRequestRefId = value; OnPropertyChanged(nameof(CreditRequestRefId)); } }
+        public string CreditRequestRefId { get => _creditRequestRefId; set => Set(ref _creditRequestRefId, value); }
         private int _creditNoteDocId;
-        public int CreditNoteDocId { get { return _creditNoteDocId; } set { _creditNoteDocId = value; OnPropertyChanged(nameof(CreditNoteDocId)); } }
+        public int CreditNoteDocId { get => _creditNoteDocId; set => Set(ref _creditNoteDocId, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _subTotal;
-        public decimal SubTotal { get { return _subTotal; } set { _subTotal = value; OnPropertyChanged(nameof(SubTotal)); } }
+        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _discount;
-        public decimal Discount { get { return _discount; } set { _discount = value; OnPropertyChanged(nameof(Discount)); } }
+        public decimal Discount { get => _discount; set => Set(ref _discount, value); }
         private decimal _vat;
-        public decimal Vat { get { return _vat; } set { _vat = value; OnPropertyChanged(nameof(Vat)); } }
+        public decimal Vat { get => _vat; set => Set(ref _vat, value); }
         private decimal _creditReuestCreditNoteAmount;
-        public decimal CreditReuestCreditNoteAmount { get { return _creditReuestCreditNoteAmount; } set { _creditReuestCreditNoteAmount = value; OnPropertyChanged(nameof(CreditReuestCreditNoteAmount)); } }
+        public decimal CreditReuestCreditNoteAmount { get => _creditReuestCreditNoteAmount; set => Set(ref _creditReuestCreditNoteAmount, value); }
         private long _cNCustTrID;
-        public long CNCustTrID { get { return _cNCustTrID; } set { _cNCustTrID = value; OnPropertyChanged(nameof(CNCustTrID)); } }
+        public long CNCustTrID { get => _cNCustTrID; set => Set(ref _cNCustTrID, value); }
     }
 
     public partial class UpsellItemEntity : BaseEntity
     {
         private decimal _qtyToUse;
-        public decimal QtyToUse { get { return _qtyToUse; } set { _qtyToUse = value; OnPropertyChanged(nameof(QtyToUse)); } }
+        public decimal QtyToUse { get => _qtyToUse; set => Set(ref _qtyToUse, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _partDescription;
-        public string PartDescription { get { return _partDescription; } set { _partDescription = value; OnPropertyChanged(nameof(PartDescription)); } }
+        public string PartDescription { get => _partDescription; set => Set(ref _partDescription, value); }
         private bool _isUseProportionateQty;
-        public bool IsUseProportionateQty { get { return _isUseProportionateQty; } set { _isUseProportionateQty = value; OnPropertyChanged(nameof(IsUseProportionateQty)); } }
+        public bool IsUseProportionateQty { get => _isUseProportionateQty; set => Set(ref _isUseProportionateQty, value); }
     }
 
     public partial class UserEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _password;
-        public string Password { get { return _password; } set { _password = value; OnPropertyChanged(nameof(Password)); } }
+        public string Password { get => _password; set => Set(ref _password, value); }
         private bool _isAdmin;
-        public bool IsAdmin { get { return _isAdmin; } set { _isAdmin = value; OnPropertyChanged(nameof(IsAdmin)); } }
+        public bool IsAdmin { get => _isAdmin; set => Set(ref _isAdmin, value); }
         private string _aRDepartment;
-        public string ARDepartment { get { return _aRDepartment; } set { _aRDepartment = value; OnPropertyChanged(nameof(ARDepartment)); } }
+        public string ARDepartment { get => _aRDepartment; set => Set(ref _aRDepartment, value); }
         private string _aPDepartment;
-        public string APDepartment { get { return _aPDepartment; } set { _aPDepartment = value; OnPropertyChanged(nameof(APDepartment)); } }
+        public string APDepartment { get => _aPDepartment; set => Set(ref _aPDepartment, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private bool _isLockedOut;
-        public bool IsLockedOut { get { return _isLockedOut; } set { _isLockedOut = value; OnPropertyChanged(nameof(IsLockedOut)); } }
+        public bool IsLockedOut { get => _isLockedOut; set => Set(ref _isLockedOut, value); }
         private string _selectedDefaultCompanyLocation;
-        public string SelectedDefaultCompanyLocation { get { return _selectedDefaultCompanyLocation; } set { _selectedDefaultCompanyLocation = value; OnPropertyChanged(nameof(SelectedDefaultCompanyLocation)); } }
+        public string SelectedDefaultCompanyLocation { get => _selectedDefaultCompanyLocation; set => Set(ref _selectedDefaultCompanyLocation, value); }
         private string _passwordAgain;
-        public string PasswordAgain { get { return _passwordAgain; } set { _passwordAgain = value; OnPropertyChanged(nameof(PasswordAgain)); } }
+        public string PasswordAgain { get => _passwordAgain; set => Set(ref _passwordAgain, value); }
         private bool _aRPriceChangeAllowed;
-        public bool ARPriceChangeAllowed { get { return _aRPriceChangeAllowed; } set { _aRPriceChangeAllowed = value; OnPropertyChanged(nameof(ARPriceChangeAllowed)); } }
+        public bool ARPriceChangeAllowed { get => _aRPriceChangeAllowed; set => Set(ref _aRPriceChangeAllowed, value); }
         private bool _aRSalesPersonChangeApproval;
-        public bool ARSalesPersonChangeApproval { get { return _aRSalesPersonChangeApproval; } set { _aRSalesPersonChangeApproval = value; OnPropertyChanged(nameof(ARSalesPersonChangeApproval)); } }
+        public bool ARSalesPersonChangeApproval { get => _aRSalesPersonChangeApproval; set => Set(ref _aRSalesPersonChangeApproval, value); }
         private bool _aRCreditBlockSI;
-        public bool ARCreditBlockSI { get { return _aRCreditBlockSI; } set { _aRCreditBlockSI = value; OnPropertyChanged(nameof(ARCreditBlockSI)); } }
+        public bool ARCreditBlockSI { get => _aRCreditBlockSI; set => Set(ref _aRCreditBlockSI, value); }
         private int _selectedSegmentIndex;
-        public int SelectedSegmentIndex { get { return _selectedSegmentIndex; } set { _selectedSegmentIndex = value; OnPropertyChanged(nameof(SelectedSegmentIndex)); } }
+        public int SelectedSegmentIndex { get => _selectedSegmentIndex; set => Set(ref _selectedSegmentIndex, value); }
         private bool _aRCreditBlockSO;
-        public bool ARCreditBlockSO { get { return _aRCreditBlockSO; } set { _aRCreditBlockSO = value; OnPropertyChanged(nameof(ARCreditBlockSO)); } }
+        public bool ARCreditBlockSO { get => _aRCreditBlockSO; set => Set(ref _aRCreditBlockSO, value); }
         private string _cellNumber;
-        public string CellNumber { get { return _cellNumber; } set { _cellNumber = value; OnPropertyChanged(nameof(CellNumber)); } }
+        public string CellNumber { get => _cellNumber; set => Set(ref _cellNumber, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private bool _pOSDrawers;
-        public bool POSDrawers { get { return _pOSDrawers; } set { _pOSDrawers = value; OnPropertyChanged(nameof(POSDrawers)); } }
+        public bool POSDrawers { get => _pOSDrawers; set => Set(ref _pOSDrawers, value); }
         private int _selectedSegmentCodeIndex;
-        public int SelectedSegmentCodeIndex { get { return _selectedSegmentCodeIndex; } set { _selectedSegmentCodeIndex = value; OnPropertyChanged(nameof(SelectedSegmentCodeIndex)); } }
+        public int SelectedSegmentCodeIndex { get => _selectedSegmentCodeIndex; set => Set(ref _selectedSegmentCodeIndex, value); }
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private Guid _sessionID;
-        public Guid SessionID { get { return _sessionID; } set { _sessionID = value; OnPropertyChanged(nameof(SessionID)); } }
+        public Guid SessionID { get => _sessionID; set => Set(ref _sessionID, value); }
         private int _aRDept;
-        public int ARDept { get { return _aRDept; } set { _aRDept = value; OnPropertyChanged(nameof(ARDept)); } }
+        public int ARDept { get => _aRDept; set => Set(ref _aRDept, value); }
         private int _aPDept;
-        public int APDept { get { return _aPDept; } set { _aPDept = value; OnPropertyChanged(nameof(APDept)); } }
+        public int APDept { get => _aPDept; set => Set(ref _aPDept, value); }
         private bool _mustChange;
-        public bool MustChange { get { return _mustChange; } set { _mustChange = value; OnPropertyChanged(nameof(MustChange)); } }
+        public bool MustChange { get => _mustChange; set => Set(ref _mustChange, value); }
         private bool _aRSOAdjAllowed;
-        public bool ARSOAdjAllowed { get { return _aRSOAdjAllowed; } set { _aRSOAdjAllowed = value; OnPropertyChanged(nameof(ARSOAdjAllowed)); } }
+        public bool ARSOAdjAllowed { get => _aRSOAdjAllowed; set => Set(ref _aRSOAdjAllowed, value); }
         private bool _aRSQAdjAllowed;
-        public bool ARSQAdjAllowed { get { return _aRSQAdjAllowed; } set { _aRSQAdjAllowed = value; OnPropertyChanged(nameof(ARSQAdjAllowed)); } }
+        public bool ARSQAdjAllowed { get => _aRSQAdjAllowed; set => Set(ref _aRSQAdjAllowed, value); }
         private bool _wSCreditBlockPJB;
-        public bool WSCreditBlockPJB { get { return _wSCreditBlockPJB; } set { _wSCreditBlockPJB = value; OnPropertyChanged(nameof(WSCreditBlockPJB)); } }
+        public bool WSCreditBlockPJB { get => _wSCreditBlockPJB; set => Set(ref _wSCreditBlockPJB, value); }
         private bool _invCatMarginApproval;
-        public bool InvCatMarginApproval { get { return _invCatMarginApproval; } set { _invCatMarginApproval = value; OnPropertyChanged(nameof(InvCatMarginApproval)); } }
+        public bool InvCatMarginApproval { get => _invCatMarginApproval; set => Set(ref _invCatMarginApproval, value); }
         private string _vendName;
-        public string VendName { get { return _vendName; } set { _vendName = value; OnPropertyChanged(nameof(VendName)); } }
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private bool _salesInvoice;
-        public bool SalesInvoice { get { return _salesInvoice; } set { _salesInvoice = value; OnPropertyChanged(nameof(SalesInvoice)); } }
+        public bool SalesInvoice { get => _salesInvoice; set => Set(ref _salesInvoice, value); }
         private bool _aRInvoiceAdjAllowed;
-        public bool ARInvoiceAdjAllowed { get { return _aRInvoiceAdjAllowed; } set { _aRInvoiceAdjAllowed = value; OnPropertyChanged(nameof(ARInvoiceAdjAllowed)); } }
+        public bool ARInvoiceAdjAllowed { get => _aRInvoiceAdjAllowed; set => Set(ref _aRInvoiceAdjAllowed, value); }
         private bool _aRLBAdjAllowed;
-        public bool ARLBAdjAllowed { get { return _aRLBAdjAllowed; } set { _aRLBAdjAllowed = value; OnPropertyChanged(nameof(ARLBAdjAllowed)); } }
+        public bool ARLBAdjAllowed { get => _aRLBAdjAllowed; set => Set(ref _aRLBAdjAllowed, value); }
         private bool _aRCRAdjAllowed;
-        public bool ARCRAdjAllowed { get { return _aRCRAdjAllowed; } set { _aRCRAdjAllowed = value; OnPropertyChanged(nameof(ARCRAdjAllowed)); } }
+        public bool ARCRAdjAllowed { get => _aRCRAdjAllowed; set => Set(ref _aRCRAdjAllowed, value); }
         private bool _aRCNAdjAllowed;
-        public bool ARCNAdjAllowed { get { return _aRCNAdjAllowed; } set { _aRCNAdjAllowed = value; OnPropertyChanged(nameof(ARCNAdjAllowed)); } }
+        public bool ARCNAdjAllowed { get => _aRCNAdjAllowed; set => Set(ref _aRCNAdjAllowed, value); }
         private bool _aRConfirmDeliveryAllowed;
-        public bool ARConfirmDeliveryAllowed { get { return _aRConfirmDeliveryAllowed; } set { _aRConfirmDeliveryAllowed = value; OnPropertyChanged(nameof(ARConfirmDeliveryAllowed)); } }
+        public bool ARConfirmDeliveryAllowed { get => _aRConfirmDeliveryAllowed; set => Set(ref _aRConfirmDeliveryAllowed, value); }
         private bool _pOSAuthPayByAccount;
-        public bool POSAuthPayByAccount { get { return _pOSAuthPayByAccount; } set { _pOSAuthPayByAccount = value; OnPropertyChanged(nameof(POSAuthPayByAccount)); } }
+        public bool POSAuthPayByAccount { get => _pOSAuthPayByAccount; set => Set(ref _pOSAuthPayByAccount, value); }
         private bool _aRCNChangesAllowed;
-        public bool ARCNChangesAllowed { get { return _aRCNChangesAllowed; } set { _aRCNChangesAllowed = value; OnPropertyChanged(nameof(ARCNChangesAllowed)); } }
+        public bool ARCNChangesAllowed { get => _aRCNChangesAllowed; set => Set(ref _aRCNChangesAllowed, value); }
         private string _group;
-        public string Group { get { return _group; } set { _group = value; OnPropertyChanged(nameof(Group)); } }
+        public string Group { get => _group; set => Set(ref _group, value); }
         private bool _aPPR;
-        public bool APPR { get { return _aPPR; } set { _aPPR = value; OnPropertyChanged(nameof(APPR)); } }
+        public bool APPR { get => _aPPR; set => Set(ref _aPPR, value); }
         private bool _aRRR;
-        public bool ARRR { get { return _aRRR; } set { _aRRR = value; OnPropertyChanged(nameof(ARRR)); } }
+        public bool ARRR { get => _aRRR; set => Set(ref _aRRR, value); }
         private bool _iR;
-        public bool IR { get { return _iR; } set { _iR = value; OnPropertyChanged(nameof(IR)); } }
+        public bool IR { get => _iR; set => Set(ref _iR, value); }
         private bool _wR;
-        public bool WR { get { return _wR; } set { _wR = value; OnPropertyChanged(nameof(WR)); } }
+        public bool WR { get => _wR; set => Set(ref _wR, value); }
         private bool _pOSR;
-        public bool POSR { get { return _pOSR; } set { _pOSR = value; OnPropertyChanged(nameof(POSR)); } }
+        public bool POSR { get => _pOSR; set => Set(ref _pOSR, value); }
         private bool _bR;
-        public bool BR { get { return _bR; } set { _bR = value; OnPropertyChanged(nameof(BR)); } }
+        public bool BR { get => _bR; set => Set(ref _bR, value); }
         private bool _wSCreditBlockIJB;
-        public bool WSCreditBlockIJB { get { return _wSCreditBlockIJB; } set { _wSCreditBlockIJB = value; OnPropertyChanged(nameof(WSCreditBlockIJB)); } }
+        public bool WSCreditBlockIJB { get => _wSCreditBlockIJB; set => Set(ref _wSCreditBlockIJB, value); }
         private bool _aRFHQAdjAllowed;
-        public bool ARFHQAdjAllowed { get { return _aRFHQAdjAllowed; } set { _aRFHQAdjAllowed = value; OnPropertyChanged(nameof(ARFHQAdjAllowed)); } }
+        public bool ARFHQAdjAllowed { get => _aRFHQAdjAllowed; set => Set(ref _aRFHQAdjAllowed, value); }
         private bool _wSQuoteAdjAllowed;
-        public bool WSQuoteAdjAllowed { get { return _wSQuoteAdjAllowed; } set { _wSQuoteAdjAllowed = value; OnPropertyChanged(nameof(WSQuoteAdjAllowed)); } }
+        public bool WSQuoteAdjAllowed { get => _wSQuoteAdjAllowed; set => Set(ref _wSQuoteAdjAllowed, value); }
         private bool _wSProcessJobAdjAllowed;
-        public bool WSProcessJobAdjAllowed { get { return _wSProcessJobAdjAllowed; } set { _wSProcessJobAdjAllowed = value; OnPropertyChanged(nameof(WSProcessJobAdjAllowed)); } }
+        public bool WSProcessJobAdjAllowed { get => _wSProcessJobAdjAllowed; set => Set(ref _wSProcessJobAdjAllowed, value); }
         private bool _wSInvoiceAdjAllowed;
-        public bool WSInvoiceAdjAllowed { get { return _wSInvoiceAdjAllowed; } set { _wSInvoiceAdjAllowed = value; OnPropertyChanged(nameof(WSInvoiceAdjAllowed)); } }
+        public bool WSInvoiceAdjAllowed { get => _wSInvoiceAdjAllowed; set => Set(ref _wSInvoiceAdjAllowed, value); }
         private bool _wSCRAdjAllowed;
-        public bool WSCRAdjAllowed { get { return _wSCRAdjAllowed; } set { _wSCRAdjAllowed = value; OnPropertyChanged(nameof(WSCRAdjAllowed)); } }
+        public bool WSCRAdjAllowed { get => _wSCRAdjAllowed; set => Set(ref _wSCRAdjAllowed, value); }
         private bool _wSCNAdjAllowed;
-        public bool WSCNAdjAllowed { get { return _wSCNAdjAllowed; } set { _wSCNAdjAllowed = value; OnPropertyChanged(nameof(WSCNAdjAllowed)); } }
+        public bool WSCNAdjAllowed { get => _wSCNAdjAllowed; set => Set(ref _wSCNAdjAllowed, value); }
         private bool _pOSCreateCustomer;
-        public bool POSCreateCustomer { get { return _pOSCreateCustomer; } set { _pOSCreateCustomer = value; OnPropertyChanged(nameof(POSCreateCustomer)); } }
+        public bool POSCreateCustomer { get => _pOSCreateCustomer; set => Set(ref _pOSCreateCustomer, value); }
         private bool _pOSReprintInvoiceFromHistory;
-        public bool POSReprintInvoiceFromHistory { get { return _pOSReprintInvoiceFromHistory; } set { _pOSReprintInvoiceFromHistory = value; OnPropertyChanged(nameof(POSReprintInvoiceFromHistory)); } }
+        public bool POSReprintInvoiceFromHistory { get => _pOSReprintInvoiceFromHistory; set => Set(ref _pOSReprintInvoiceFromHistory, value); }
         private bool _isSelected;
-        public bool IsSelected { get { return _isSelected; } set { _isSelected = value; OnPropertyChanged(nameof(IsSelected)); } }
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private bool _pOSReversePreviousReceipts;
-        public bool POSReversePreviousReceipts { get { return _pOSReversePreviousReceipts; } set { _pOSReversePreviousReceipts = value; OnPropertyChanged(nameof(POSReversePreviousReceipts)); } }
+        public bool POSReversePreviousReceipts { get => _pOSReversePreviousReceipts; set => Set(ref _pOSReversePreviousReceipts, value); }
         private bool _pOSPayouts;
-        public bool POSPayouts { get { return _pOSPayouts; } set { _pOSPayouts = value; OnPropertyChanged(nameof(POSPayouts)); } }
+        public bool POSPayouts { get => _pOSPayouts; set => Set(ref _pOSPayouts, value); }
         private bool _pOSAuthoriseRefunds;
-        public bool POSAuthoriseRefunds { get { return _pOSAuthoriseRefunds; } set { _pOSAuthoriseRefunds = value; OnPropertyChanged(nameof(POSAuthoriseRefunds)); } }
+        public bool POSAuthoriseRefunds { get => _pOSAuthoriseRefunds; set => Set(ref _pOSAuthoriseRefunds, value); }
         private bool _pOSOpenCashDrawer;
-        public bool POSOpenCashDrawer { get { return _pOSOpenCashDrawer; } set { _pOSOpenCashDrawer = value; OnPropertyChanged(nameof(POSOpenCashDrawer)); } }
+        public bool POSOpenCashDrawer { get => _pOSOpenCashDrawer; set => Set(ref _pOSOpenCashDrawer, value); }
         private bool _pOSOpenPreviousReceipts;
-        public bool POSOpenPreviousReceipts { get { return _pOSOpenPreviousReceipts; } set { _pOSOpenPreviousReceipts = value; OnPropertyChanged(nameof(POSOpenPreviousReceipts)); } }
+        public bool POSOpenPreviousReceipts { get => _pOSOpenPreviousReceipts; set => Set(ref _pOSOpenPreviousReceipts, value); }
         private bool _pOSRePrintLastInvoice;
-        public bool POSRePrintLastInvoice { get { return _pOSRePrintLastInvoice; } set { _pOSRePrintLastInvoice = value; OnPropertyChanged(nameof(POSRePrintLastInvoice)); } }
+        public bool POSRePrintLastInvoice { get => _pOSRePrintLastInvoice; set => Set(ref _pOSRePrintLastInvoice, value); }
         private bool _isDispensingCashOnCashGuard;
-        public bool IsDispensingCashOnCashGuard { get { return _isDispensingCashOnCashGuard; } set { _isDispensingCashOnCashGuard = value; OnPropertyChanged(nameof(IsDispensingCashOnCashGuard)); } }
+        public bool IsDispensingCashOnCashGuard { get => _isDispensingCashOnCashGuard; set => Set(ref _isDispensingCashOnCashGuard, value); }
         private bool _pOSAuthoriseReturn;
-        public bool POSAuthoriseReturn { get { return _pOSAuthoriseReturn; } set { _pOSAuthoriseReturn = value; OnPropertyChanged(nameof(POSAuthoriseReturn)); } }
+        public bool POSAuthoriseReturn { get => _pOSAuthoriseReturn; set => Set(ref _pOSAuthoriseReturn, value); }
         private string _selectedSegmentCodeText;
-        public string SelectedSegmentCodeText { get { return _selectedSegmentCodeText; } set { _selectedSegmentCodeText = value; OnPropertyChanged(nameof(SelectedSegmentCodeText)); } }
+        public string SelectedSegmentCodeText { get => _selectedSegmentCodeText; set => Set(ref _selectedSegmentCodeText, value); }
         private DateTime _lastLogin;
-        public DateTime LastLogin { get { return _lastLogin; } set { _lastLogin = value; OnPropertyChanged(nameof(LastLogin)); } }
+        public DateTime LastLogin { get => _lastLogin; set => Set(ref _lastLogin, value); }
         private bool _wSCNChangesAllowed;
-        public bool WSCNChangesAllowed { get { return _wSCNChangesAllowed; } set { _wSCNChangesAllowed = value; OnPropertyChanged(nameof(WSCNChangesAllowed)); } }
+        public bool WSCNChangesAllowed { get => _wSCNChangesAllowed; set => Set(ref _wSCNChangesAllowed, value); }
         private bool _aRDAAdjustmentApproval;
-        public bool ARDAAdjustmentApproval { get { return _aRDAAdjustmentApproval; } set { _aRDAAdjustmentApproval = value; OnPropertyChanged(nameof(ARDAAdjustmentApproval)); } }
+        public bool ARDAAdjustmentApproval { get => _aRDAAdjustmentApproval; set => Set(ref _aRDAAdjustmentApproval, value); }
         private bool _aRChangeDocInfo;
-        public bool ARChangeDocInfo { get { return _aRChangeDocInfo; } set { _aRChangeDocInfo = value; OnPropertyChanged(nameof(ARChangeDocInfo)); } }
+        public bool ARChangeDocInfo { get => _aRChangeDocInfo; set => Set(ref _aRChangeDocInfo, value); }
         private bool _aRShowStatsOnDocs;
-        public bool ARShowStatsOnDocs { get { return _aRShowStatsOnDocs; } set { _aRShowStatsOnDocs = value; OnPropertyChanged(nameof(ARShowStatsOnDocs)); } }
+        public bool ARShowStatsOnDocs { get => _aRShowStatsOnDocs; set => Set(ref _aRShowStatsOnDocs, value); }
         private string _fHQCreatePurchaseOrder;
-        public string FHQCreatePurchaseOrder { get { return _fHQCreatePurchaseOrder; } set { _fHQCreatePurchaseOrder = value; OnPropertyChanged(nameof(FHQCreatePurchaseOrder)); } }
+        public string FHQCreatePurchaseOrder { get => _fHQCreatePurchaseOrder; set => Set(ref _fHQCreatePurchaseOrder, value); }
         private string _company;
-        public string Company { get { return _company; } set { _company = value; OnPropertyChanged(nameof(Company)); } }
+        public string Company { get => _company; set => Set(ref _company, value); }
         private string _wHShp;
-        public string WHShp { get { return _wHShp; } set { _wHShp = value; OnPropertyChanged(nameof(WHShp)); } }
+        public string WHShp { get => _wHShp; set => Set(ref _wHShp, value); }
         private string _wHShpRemove;
-        public string WHShpRemove { get { return _wHShpRemove; } set { _wHShpRemove = value; OnPropertyChanged(nameof(WHShpRemove)); } }
+        public string WHShpRemove { get => _wHShpRemove; set => Set(ref _wHShpRemove, value); }
         private string _wHCont;
-        public string WHCont { get { return _wHCont; } set { _wHCont = value; OnPropertyChanged(nameof(WHCont)); } }
+        public string WHCont { get => _wHCont; set => Set(ref _wHCont, value); }
         private string _wHStPick;
-        public string WHStPick { get { return _wHStPick; } set { _wHStPick = value; OnPropertyChanged(nameof(WHStPick)); } }
+        public string WHStPick { get => _wHStPick; set => Set(ref _wHStPick, value); }
         private string _wHContRemove;
-        public string WHContRemove { get { return _wHContRemove; } set { _wHContRemove = value; OnPropertyChanged(nameof(WHContRemove)); } }
+        public string WHContRemove { get => _wHContRemove; set => Set(ref _wHContRemove, value); }
         private bool _aRViewMarginPercentage;
-        public bool ARViewMarginPercentage { get { return _aRViewMarginPercentage; } set { _aRViewMarginPercentage = value; OnPropertyChanged(nameof(ARViewMarginPercentage)); } }
+        public bool ARViewMarginPercentage { get => _aRViewMarginPercentage; set => Set(ref _aRViewMarginPercentage, value); }
         private bool _aREditDeliveryMethod;
-        public bool AREditDeliveryMethod { get { return _aREditDeliveryMethod; } set { _aREditDeliveryMethod = value; OnPropertyChanged(nameof(AREditDeliveryMethod)); } }
+        public bool AREditDeliveryMethod { get => _aREditDeliveryMethod; set => Set(ref _aREditDeliveryMethod, value); }
         private decimal _aRCredit;
-        public decimal ARCredit { get { return _aRCredit; } set { _aRCredit = value; OnPropertyChanged(nameof(ARCredit)); } }
+        public decimal ARCredit { get => _aRCredit; set => Set(ref _aRCredit, value); }
         private bool _aRChangeDept;
-        public bool ARChangeDept { get { return _aRChangeDept; } set { _aRChangeDept = value; OnPropertyChanged(nameof(ARChangeDept)); } }
+        public bool ARChangeDept { get => _aRChangeDept; set => Set(ref _aRChangeDept, value); }
         private bool _aRAllowCreditNotesAndRequestItems;
-        public bool ARAllowCreditNotesAndRequestItems { get { return _aRAllowCreditNotesAndRequestItems; } set { _aRAllowCreditNotesAndRequestItems = value; OnPropertyChanged(nameof(ARAllowCreditNotesAndRequestItems)); } }
+        public bool ARAllowCreditNotesAndRequestItems { get => _aRAllowCreditNotesAndRequestItems; set => Set(ref _aRAllowCreditNotesAndRequestItems, value); }
         private bool _aRPrintPreview;
-        public bool ARPrintPreview { get { return _aRPrintPreview; } set { _aRPrintPreview = value; OnPropertyChanged(nameof(ARPrintPreview)); } }
+        public bool ARPrintPreview { get => _aRPrintPreview; set => Set(ref _aRPrintPreview, value); }
         private bool _inventory;
-        public bool Inventory { get { return _inventory; } set { _inventory = value; OnPropertyChanged(nameof(Inventory)); } }
+        public bool Inventory { get => _inventory; set => Set(ref _inventory, value); }
         private bool _invBrowser;
-        public bool InvBrowser { get { return _invBrowser; } set { _invBrowser = value; OnPropertyChanged(nameof(InvBrowser)); } }
+        public bool InvBrowser { get => _invBrowser; set => Set(ref _invBrowser, value); }
         private string _invNumber;
-        public string InvNumber { get { return _invNumber; } set { _invNumber = value; OnPropertyChanged(nameof(InvNumber)); } }
+        public string InvNumber { get => _invNumber; set => Set(ref _invNumber, value); }
         private string _cNNumber;
-        public string CNNumber { get { return _cNNumber; } set { _cNNumber = value; OnPropertyChanged(nameof(CNNumber)); } }
+        public string CNNumber { get => _cNNumber; set => Set(ref _cNNumber, value); }
         private string _cRNumber;
-        public string CRNumber { get { return _cRNumber; } set { _cRNumber = value; OnPropertyChanged(nameof(CRNumber)); } }
+        public string CRNumber { get => _cRNumber; set => Set(ref _cRNumber, value); }
         private string _quoteNumber;
-        public string QuoteNumber { get { return _quoteNumber; } set { _quoteNumber = value; OnPropertyChanged(nameof(QuoteNumber)); } }
+        public string QuoteNumber { get => _quoteNumber; set => Set(ref _quoteNumber, value); }
         private string _pYNumber;
-        public string PYNumber { get { return _pYNumber; } set { _pYNumber = value; OnPropertyChanged(nameof(PYNumber)); } }
+        public string PYNumber { get => _pYNumber; set => Set(ref _pYNumber, value); }
         private string _payables;
-        public string Payables { get { return _payables; } set { _payables = value; OnPropertyChanged(nameof(Payables)); } }
+        public string Payables { get => _payables; set => Set(ref _payables, value); }
         private string _aPSetupPQApprovers;
-        public string APSetupPQApprovers { get { return _aPSetupPQApprovers; } set { _aPSetupPQApprovers = value; OnPropertyChanged(nameof(APSetupPQApprovers)); } }
+        public string APSetupPQApprovers { get => _aPSetupPQApprovers; set => Set(ref _aPSetupPQApprovers, value); }
         private string _aPSetupIRApprovers;
-        public string APSetupIRApprovers { get { return _aPSetupIRApprovers; } set { _aPSetupIRApprovers = value; OnPropertyChanged(nameof(APSetupIRApprovers)); } }
+        public string APSetupIRApprovers { get => _aPSetupIRApprovers; set => Set(ref _aPSetupIRApprovers, value); }
         private long _sHNumber;
-        public long SHNumber { get { return _sHNumber; } set { _sHNumber = value; OnPropertyChanged(nameof(SHNumber)); } }
+        public long SHNumber { get => _sHNumber; set => Set(ref _sHNumber, value); }
         private long _tKNumber;
-        public long TKNumber { get { return _tKNumber; } set { _tKNumber = value; OnPropertyChanged(nameof(TKNumber)); } }
+        public long TKNumber { get => _tKNumber; set => Set(ref _tKNumber, value); }
         private long _mSNumber;
-        public long MSNumber { get { return _mSNumber; } set { _mSNumber = value; OnPropertyChanged(nameof(MSNumber)); } }
+        public long MSNumber { get => _mSNumber; set => Set(ref _mSNumber, value); }
         private long _pINumber;
-        public long PINumber { get { return _pINumber; } set { _pINumber = value; OnPropertyChanged(nameof(PINumber)); } }
+        public long PINumber { get => _pINumber; set => Set(ref _pINumber, value); }
         private string _sONumber;
-        public string SONumber { get { return _sONumber; } set { _sONumber = value; OnPropertyChanged(nameof(SONumber)); } }
+        public string SONumber { get => _sONumber; set => Set(ref _sONumber, value); }
         private decimal _invCanChangeSellingPrice;
-        public decimal InvCanChangeSellingPrice { get { return _invCanChangeSellingPrice; } set { _invCanChangeSellingPrice = value; OnPropertyChanged(nameof(InvCanChangeSellingPrice)); } }
+        public decimal InvCanChangeSellingPrice { get => _invCanChangeSellingPrice; set => Set(ref _invCanChangeSellingPrice, value); }
         private string _aRBlockDesc;
-        public string ARBlockDesc { get { return _aRBlockDesc; } set { _aRBlockDesc = value; OnPropertyChanged(nameof(ARBlockDesc)); } }
+        public string ARBlockDesc { get => _aRBlockDesc; set => Set(ref _aRBlockDesc, value); }
         private string _aRBlockUnit;
-        public string ARBlockUnit { get { return _aRBlockUnit; } set { _aRBlockUnit = value; OnPropertyChanged(nameof(ARBlockUnit)); } }
+        public string ARBlockUnit { get => _aRBlockUnit; set => Set(ref _aRBlockUnit, value); }
         private decimal _aRBlockDiscount;
-        public decimal ARBlockDiscount { get { return _aRBlockDiscount; } set { _aRBlockDiscount = value; OnPropertyChanged(nameof(ARBlockDiscount)); } }
+        public decimal ARBlockDiscount { get => _aRBlockDiscount; set => Set(ref _aRBlockDiscount, value); }
         private decimal _aRBlockTax;
-        public decimal ARBlockTax { get { return _aRBlockTax; } set { _aRBlockTax = value; OnPropertyChanged(nameof(ARBlockTax)); } }
+        public decimal ARBlockTax { get => _aRBlockTax; set => Set(ref _aRBlockTax, value); }
         private string _rCNumber;
-        public string RCNumber { get { return _rCNumber; } set { _rCNumber = value; OnPropertyChanged(nameof(RCNumber)); } }
+        public string RCNumber { get => _rCNumber; set => Set(ref _rCNumber, value); }
         private long _cBNumber;
-        public long CBNumber { get { return _cBNumber; } set { _cBNumber = value; OnPropertyChanged(nameof(CBNumber)); } }
+        public long CBNumber { get => _cBNumber; set => Set(ref _cBNumber, value); }
         private string _lBNumber;
-        public string LBNumber { get { return _lBNumber; } set { _lBNumber = value; OnPropertyChanged(nameof(LBNumber)); } }
+        public string LBNumber { get => _lBNumber; set => Set(ref _lBNumber, value); }
         private bool _aRMatrixTypeEdit;
-        public bool ARMatrixTypeEdit { get { return _aRMatrixTypeEdit; } set { _aRMatrixTypeEdit = value; OnPropertyChanged(nameof(ARMatrixTypeEdit)); } }
+        public bool ARMatrixTypeEdit { get => _aRMatrixTypeEdit; set => Set(ref _aRMatrixTypeEdit, value); }
         private bool _aRMatrixTypeRemove;
-        public bool ARMatrixTypeRemove { get { return _aRMatrixTypeRemove; } set { _aRMatrixTypeRemove = value; OnPropertyChanged(nameof(ARMatrixTypeRemove)); } }
+        public bool ARMatrixTypeRemove { get => _aRMatrixTypeRemove; set => Set(ref _aRMatrixTypeRemove, value); }
         private decimal _invShowItemCost;
-        public decimal InvShowItemCost { get { return _invShowItemCost; } set { _invShowItemCost = value; OnPropertyChanged(nameof(InvShowItemCost)); } }
+        public decimal InvShowItemCost { get => _invShowItemCost; set => Set(ref _invShowItemCost, value); }
         private bool _wHDelMethod;
-        public bool WHDelMethod { get { return _wHDelMethod; } set { _wHDelMethod = value; OnPropertyChanged(nameof(WHDelMethod)); } }
+        public bool WHDelMethod { get => _wHDelMethod; set => Set(ref _wHDelMethod, value); }
         private string _dANumber;
-        public string DANumber { get { return _dANumber; } set { _dANumber = value; OnPropertyChanged(nameof(DANumber)); } }
+        public string DANumber { get => _dANumber; set => Set(ref _dANumber, value); }
         private string _quSysNumber;
-        public string QuSysNumber { get { return _quSysNumber; } set { _quSysNumber = value; OnPropertyChanged(nameof(QuSysNumber)); } }
+        public string QuSysNumber { get => _quSysNumber; set => Set(ref _quSysNumber, value); }
         private string _transTab;
-        public string TransTab { get { return _transTab; } set { _transTab = value; OnPropertyChanged(nameof(TransTab)); } }
+        public string TransTab { get => _transTab; set => Set(ref _transTab, value); }
         private string _aPPurch;
-        public string APPurch { get { return _aPPurch; } set { _aPPurch = value; OnPropertyChanged(nameof(APPurch)); } }
+        public string APPurch { get => _aPPurch; set => Set(ref _aPPurch, value); }
         private string _aPOrders;
-        public string APOrders { get { return _aPOrders; } set { _aPOrders = value; OnPropertyChanged(nameof(APOrders)); } }
+        public string APOrders { get => _aPOrders; set => Set(ref _aPOrders, value); }
         private string _aPReq;
-        public string APReq { get { return _aPReq; } set { _aPReq = value; OnPropertyChanged(nameof(APReq)); } }
+        public string APReq { get => _aPReq; set => Set(ref _aPReq, value); }
         private string _approvePurchaseQuotes;
-        public string ApprovePurchaseQuotes { get { return _approvePurchaseQuotes; } set { _approvePurchaseQuotes = value; OnPropertyChanged(nameof(ApprovePurchaseQuotes)); } }
+        public string ApprovePurchaseQuotes { get => _approvePurchaseQuotes; set => Set(ref _approvePurchaseQuotes, value); }
         private string _approveInventoryRequistion;
-        public string ApproveInventoryRequistion { get { return _approveInventoryRequistion; } set { _approveInventoryRequistion = value; OnPropertyChanged(nameof(ApproveInventoryRequistion)); } }
+        public string ApproveInventoryRequistion { get => _approveInventoryRequistion; set => Set(ref _approveInventoryRequistion, value); }
         private string _payPayments;
-        public string PayPayments { get { return _payPayments; } set { _payPayments = value; OnPropertyChanged(nameof(PayPayments)); } }
+        public string PayPayments { get => _payPayments; set => Set(ref _payPayments, value); }
         private string _aROrders;
-        public string AROrders { get { return _aROrders; } set { _aROrders = value; OnPropertyChanged(nameof(AROrders)); } }
+        public string AROrders { get => _aROrders; set => Set(ref _aROrders, value); }
         private string _aRLayby;
-        public string ARLayby { get { return _aRLayby; } set { _aRLayby = value; OnPropertyChanged(nameof(ARLayby)); } }
+        public string ARLayby { get => _aRLayby; set => Set(ref _aRLayby, value); }
         private string _aRSales;
-        public string ARSales { get { return _aRSales; } set { _aRSales = value; OnPropertyChanged(nameof(ARSales)); } }
+        public string ARSales { get => _aRSales; set => Set(ref _aRSales, value); }
         private string _aRQuotes;
-        public string ARQuotes { get { return _aRQuotes; } set { _aRQuotes = value; OnPropertyChanged(nameof(ARQuotes)); } }
+        public string ARQuotes { get => _aRQuotes; set => Set(ref _aRQuotes, value); }
         private string _recReceipts;
-        public string RecReceipts { get { return _recReceipts; } set { _recReceipts = value; OnPropertyChanged(nameof(RecReceipts)); } }
+        public string RecReceipts { get => _recReceipts; set => Set(ref _recReceipts, value); }
         private string _top20;
-        public string Top20 { get { return _top20; } set { _top20 = value; OnPropertyChanged(nameof(Top20)); } }
+        public string Top20 { get => _top20; set => Set(ref _top20, value); }
         private string _receivables;
-        public string Receivables { get { return _receivables; } set { _receivables = value; OnPropertyChanged(nameof(Receivables)); } }
+        public string Receivables { get => _receivables; set => Set(ref _receivables, value); }
         private string _fHQCanApprove;
-        public string FHQCanApprove { get { return _fHQCanApprove; } set { _fHQCanApprove = value; OnPropertyChanged(nameof(FHQCanApprove)); } }
+        public string FHQCanApprove { get => _fHQCanApprove; set => Set(ref _fHQCanApprove, value); }
         private string _aRQuSysRemove;
-        public string ARQuSysRemove { get { return _aRQuSysRemove; } set { _aRQuSysRemove = value; OnPropertyChanged(nameof(ARQuSysRemove)); } }
+        public string ARQuSysRemove { get => _aRQuSysRemove; set => Set(ref _aRQuSysRemove, value); }
         private string _coAdmin;
-        public string CoAdmin { get { return _coAdmin; } set { _coAdmin = value; OnPropertyChanged(nameof(CoAdmin)); } }
+        public string CoAdmin { get => _coAdmin; set => Set(ref _coAdmin, value); }
         private string _coFileHandle;
-        public string CoFileHandle { get { return _coFileHandle; } set { _coFileHandle = value; OnPropertyChanged(nameof(CoFileHandle)); } }
+        public string CoFileHandle { get => _coFileHandle; set => Set(ref _coFileHandle, value); }
         private bool _trackUser;
-        public bool TrackUser { get { return _trackUser; } set { _trackUser = value; OnPropertyChanged(nameof(TrackUser)); } }
+        public bool TrackUser { get => _trackUser; set => Set(ref _trackUser, value); }
         private bool _mobPerformanceDashboard;
-        public bool MobPerformanceDashboard { get { return _mobPerformanceDashboard; } set { _mobPerformanceDashboard = value; OnPropertyChanged(nameof(MobPerformanceDashboard)); } }
+        public bool MobPerformanceDashboard { get => _mobPerformanceDashboard; set => Set(ref _mobPerformanceDashboard, value); }
         private bool _hasAnyGL;
-        public bool HasAnyGL { get { return _hasAnyGL; } set { _hasAnyGL = value; OnPropertyChanged(nameof(HasAnyGL)); } }
+        public bool HasAnyGL { get => _hasAnyGL; set => Set(ref _hasAnyGL, value); }
         private bool _hasAnyGLLedgerReports;
-        public bool HasAnyGLLedgerReports { get { return _hasAnyGLLedgerReports; } set { _hasAnyGLLedgerReports = value; OnPropertyChanged(nameof(HasAnyGLLedgerReports)); } }
+        public bool HasAnyGLLedgerReports { get => _hasAnyGLLedgerReports; set => Set(ref _hasAnyGLLedgerReports, value); }
         private bool _hasAnyGLCenterReports;
-        public bool HasAnyGLCenterReports { get { return _hasAnyGLCenterReports; } set { _hasAnyGLCenterReports = value; OnPropertyChanged(nameof(HasAnyGLCenterReports)); } }
+        public bool HasAnyGLCenterReports { get => _hasAnyGLCenterReports; set => Set(ref _hasAnyGLCenterReports, value); }
         private bool _hasAnyAP;
-        public bool HasAnyAP { get { return _hasAnyAP; } set { _hasAnyAP = value; OnPropertyChanged(nameof(HasAnyAP)); } }
+        public bool HasAnyAP { get => _hasAnyAP; set => Set(ref _hasAnyAP, value); }
         private bool _hasAnyPayablesReports;
-        public bool HasAnyPayablesReports { get { return _hasAnyPayablesReports; } set { _hasAnyPayablesReports = value; OnPropertyChanged(nameof(HasAnyPayablesReports)); } }
+        public bool HasAnyPayablesReports { get => _hasAnyPayablesReports; set => Set(ref _hasAnyPayablesReports, value); }
         private string _dashAP;
-        public string DashAP { get { return _dashAP; } set { _dashAP = value; OnPropertyChanged(nameof(DashAP)); } }
+        public string DashAP { get => _dashAP; set => Set(ref _dashAP, value); }
         private bool _hasAnyAR;
-        public bool HasAnyAR { get { return _hasAnyAR; } set { _hasAnyAR = value; OnPropertyChanged(nameof(HasAnyAR)); } }
+        public bool HasAnyAR { get => _hasAnyAR; set => Set(ref _hasAnyAR, value); }
         private bool _hasAnyReceivablesReports;
-        public bool HasAnyReceivablesReports { get { return _hasAnyReceivablesReports; } set { _hasAnyReceivablesReports = value; OnPropertyChanged(nameof(HasAnyReceivablesReports)); } }
+        public bool HasAnyReceivablesReports { get => _hasAnyReceivablesReports; set => Set(ref _hasAnyReceivablesReports, value); }
         private bool _dashAR;
-        public bool DashAR { get { return _dashAR; } set { _dashAR = value; OnPropertyChanged(nameof(DashAR)); } }
+        public bool DashAR { get => _dashAR; set => Set(ref _dashAR, value); }
         private bool _hasAnyWS;
-        public bool HasAnyWS { get { return _hasAnyWS; } set { _hasAnyWS = value; OnPropertyChanged(nameof(HasAnyWS)); } }
+        public bool HasAnyWS { get => _hasAnyWS; set => Set(ref _hasAnyWS, value); }
         private bool _hasAnyWorkshopReports;
-        public bool HasAnyWorkshopReports { get { return _hasAnyWorkshopReports; } set { _hasAnyWorkshopReports = value; OnPropertyChanged(nameof(HasAnyWorkshopReports)); } }
+        public bool HasAnyWorkshopReports { get => _hasAnyWorkshopReports; set => Set(ref _hasAnyWorkshopReports, value); }
         private bool _hasAnyInv;
-        public bool HasAnyInv { get { return _hasAnyInv; } set { _hasAnyInv = value; OnPropertyChanged(nameof(HasAnyInv)); } }
+        public bool HasAnyInv { get => _hasAnyInv; set => Set(ref _hasAnyInv, value); }
         private bool _hasAnyInventoryReports;
-        public bool HasAnyInventoryReports { get { return _hasAnyInventoryReports; } set { _hasAnyInventoryReports = value; OnPropertyChanged(nameof(HasAnyInventoryReports)); } }
+        public bool HasAnyInventoryReports { get => _hasAnyInventoryReports; set => Set(ref _hasAnyInventoryReports, value); }
         private bool _dashInventory;
-        public bool DashInventory { get { return _dashInventory; } set { _dashInventory = value; OnPropertyChanged(nameof(DashInventory)); } }
+        public bool DashInventory { get => _dashInventory; set => Set(ref _dashInventory, value); }
         private bool _hasAnyWarehouse;
-        public bool HasAnyWarehouse { get { return _hasAnyWarehouse; } set { _hasAnyWarehouse = value; OnPropertyChanged(nameof(HasAnyWarehouse)); } }
+        public bool HasAnyWarehouse { get => _hasAnyWarehouse; set => Set(ref _hasAnyWarehouse, value); }
         private bool _hasAnyWarehouseReports;
-        public bool HasAnyWarehouseReports { get { return _hasAnyWarehouseReports; } set { _hasAnyWarehouseReports = value; OnPropertyChanged(nameof(HasAnyWarehouseReports)); } }
+        public bool HasAnyWarehouseReports { get => _hasAnyWarehouseReports; set => Set(ref _hasAnyWarehouseReports, value); }
         private bool _dashWarehouse;
-        public bool DashWarehouse { get { return _dashWarehouse; } set { _dashWarehouse = value; OnPropertyChanged(nameof(DashWarehouse)); } }
+        public bool DashWarehouse { get => _dashWarehouse; set => Set(ref _dashWarehouse, value); }
         private bool _hasAnyManufacturing;
-        public bool HasAnyManufacturing { get { return _hasAnyManufacturing; } set { _hasAnyManufacturing = value; OnPropertyChanged(nameof(HasAnyManufacturing)); } }
+        public bool HasAnyManufacturing { get => _hasAnyManufacturing; set => Set(ref _hasAnyManufacturing, value); }
         private bool _hasAnyManufacturingReports;
-        public bool HasAnyManufacturingReports { get { return _hasAnyManufacturingReports; } set { _hasAnyManufacturingReports = value; OnPropertyChanged(nameof(HasAnyManufacturingReports)); } }
+        public bool HasAnyManufacturingReports { get => _hasAnyManufacturingReports; set => Set(ref _hasAnyManufacturingReports, value); }
         private bool _hasAnyPOS;
-        public bool HasAnyPOS { get { return _hasAnyPOS; } set { _hasAnyPOS = value; OnPropertyChanged(nameof(HasAnyPOS)); } }
+        public bool HasAnyPOS { get => _hasAnyPOS; set => Set(ref _hasAnyPOS, value); }
         private bool _hasAnyPOSReports;
-        public bool HasAnyPOSReports { get { return _hasAnyPOSReports; } set { _hasAnyPOSReports = value; OnPropertyChanged(nameof(HasAnyPOSReports)); } }
+        public bool HasAnyPOSReports { get => _hasAnyPOSReports; set => Set(ref _hasAnyPOSReports, value); }
         private bool _hasAnyBus;
-        public bool HasAnyBus { get { return _hasAnyBus; } set { _hasAnyBus = value; OnPropertyChanged(nameof(HasAnyBus)); } }
+        public bool HasAnyBus { get => _hasAnyBus; set => Set(ref _hasAnyBus, value); }
         private bool _hasAnyBusinessReports;
-        public bool HasAnyBusinessReports { get { return _hasAnyBusinessReports; } set { _hasAnyBusinessReports = value; OnPropertyChanged(nameof(HasAnyBusinessReports)); } }
+        public bool HasAnyBusinessReports { get => _hasAnyBusinessReports; set => Set(ref _hasAnyBusinessReports, value); }
         private bool _dashBusiness;
-        public bool DashBusiness { get { return _dashBusiness; } set { _dashBusiness = value; OnPropertyChanged(nameof(DashBusiness)); } }
+        public bool DashBusiness { get => _dashBusiness; set => Set(ref _dashBusiness, value); }
         private bool _dashCRM;
-        public bool DashCRM { get { return _dashCRM; } set { _dashCRM = value; OnPropertyChanged(nameof(DashCRM)); } }
+        public bool DashCRM { get => _dashCRM; set => Set(ref _dashCRM, value); }
         private bool _cRMMyActivities;
-        public bool CRMMyActivities { get { return _cRMMyActivities; } set { _cRMMyActivities = value; OnPropertyChanged(nameof(CRMMyActivities)); } }
+        public bool CRMMyActivities { get => _cRMMyActivities; set => Set(ref _cRMMyActivities, value); }
         private bool _cRMMyActions;
-        public bool CRMMyActions { get { return _cRMMyActions; } set { _cRMMyActions = value; OnPropertyChanged(nameof(CRMMyActions)); } }
+        public bool CRMMyActions { get => _cRMMyActions; set => Set(ref _cRMMyActions, value); }
         private bool _cRMUnassignedActivities;
-        public bool CRMUnassignedActivities { get { return _cRMUnassignedActivities; } set { _cRMUnassignedActivities = value; OnPropertyChanged(nameof(CRMUnassignedActivities)); } }
+        public bool CRMUnassignedActivities { get => _cRMUnassignedActivities; set => Set(ref _cRMUnassignedActivities, value); }
         private bool _cRMNotifications;
-        public bool CRMNotifications { get { return _cRMNotifications; } set { _cRMNotifications = value; OnPropertyChanged(nameof(CRMNotifications)); } }
+        public bool CRMNotifications { get => _cRMNotifications; set => Set(ref _cRMNotifications, value); }
         private bool _cRMAllActivities;
-        public bool CRMAllActivities { get { return _cRMAllActivities; } set { _cRMAllActivities = value; OnPropertyChanged(nameof(CRMAllActivities)); } }
+        public bool CRMAllActivities { get => _cRMAllActivities; set => Set(ref _cRMAllActivities, value); }
         private bool _cRMAllActions;
-        public bool CRMAllActions { get { return _cRMAllActions; } set { _cRMAllActions = value; OnPropertyChanged(nameof(CRMAllActions)); } }
+        public bool CRMAllActions { get => _cRMAllActions; set => Set(ref _cRMAllActions, value); }
         private bool _cRMReports;
-        public bool CRMReports { get { return _cRMReports; } set { _cRMReports = value; OnPropertyChanged(nameof(CRMReports)); } }
+        public bool CRMReports { get => _cRMReports; set => Set(ref _cRMReports, value); }
         private bool _cRMDashboard;
-        public bool CRMDashboard { get { return _cRMDashboard; } set { _cRMDashboard = value; OnPropertyChanged(nameof(CRMDashboard)); } }
+        public bool CRMDashboard { get => _cRMDashboard; set => Set(ref _cRMDashboard, value); }
         private bool _hasAnySMS;
-        public bool HasAnySMS { get { return _hasAnySMS; } set { _hasAnySMS = value; OnPropertyChanged(nameof(HasAnySMS)); } }
+        public bool HasAnySMS { get => _hasAnySMS; set => Set(ref _hasAnySMS, value); }
         private bool _hasAnySMSReports;
-        public bool HasAnySMSReports { get { return _hasAnySMSReports; } set { _hasAnySMSReports = value; OnPropertyChanged(nameof(HasAnySMSReports)); } }
+        public bool HasAnySMSReports { get => _hasAnySMSReports; set => Set(ref _hasAnySMSReports, value); }
         private bool _hasAnyFixedAssets;
-        public bool HasAnyFixedAssets { get { return _hasAnyFixedAssets; } set { _hasAnyFixedAssets = value; OnPropertyChanged(nameof(HasAnyFixedAssets)); } }
+        public bool HasAnyFixedAssets { get => _hasAnyFixedAssets; set => Set(ref _hasAnyFixedAssets, value); }
         private bool _hasAnyFixedAssetsReports;
-        public bool HasAnyFixedAssetsReports { get { return _hasAnyFixedAssetsReports; } set { _hasAnyFixedAssetsReports = value; OnPropertyChanged(nameof(HasAnyFixedAssetsReports)); } }
+        public bool HasAnyFixedAssetsReports { get => _hasAnyFixedAssetsReports; set => Set(ref _hasAnyFixedAssetsReports, value); }
         private string _mainSum;
-        public string MainSum { get { return _mainSum; } set { _mainSum = value; OnPropertyChanged(nameof(MainSum)); } }
+        public string MainSum { get => _mainSum; set => Set(ref _mainSum, value); }
         private bool _hasAnyDashboards;
-        public bool HasAnyDashboards { get { return _hasAnyDashboards; } set { _hasAnyDashboards = value; OnPropertyChanged(nameof(HasAnyDashboards)); } }
+        public bool HasAnyDashboards { get => _hasAnyDashboards; set => Set(ref _hasAnyDashboards, value); }
         private bool _dashMain;
-        public bool DashMain { get { return _dashMain; } set { _dashMain = value; OnPropertyChanged(nameof(DashMain)); } }
+        public bool DashMain { get => _dashMain; set => Set(ref _dashMain, value); }
         private bool _bITab;
-        public bool BITab { get { return _bITab; } set { _bITab = value; OnPropertyChanged(nameof(BITab)); } }
+        public bool BITab { get => _bITab; set => Set(ref _bITab, value); }
         private bool _bICubeAdd;
-        public bool BICubeAdd { get { return _bICubeAdd; } set { _bICubeAdd = value; OnPropertyChanged(nameof(BICubeAdd)); } }
+        public bool BICubeAdd { get => _bICubeAdd; set => Set(ref _bICubeAdd, value); }
         private bool _bICubeEdit;
-        public bool BICubeEdit { get { return _bICubeEdit; } set { _bICubeEdit = value; OnPropertyChanged(nameof(BICubeEdit)); } }
+        public bool BICubeEdit { get => _bICubeEdit; set => Set(ref _bICubeEdit, value); }
         private bool _bICubeDelete;
-        public bool BICubeDelete { get { return _bICubeDelete; } set { _bICubeDelete = value; OnPropertyChanged(nameof(BICubeDelete)); } }
+        public bool BICubeDelete { get => _bICubeDelete; set => Set(ref _bICubeDelete, value); }
         private string _pOSCash;
-        public string POSCash { get { return _pOSCash; } set { _pOSCash = value; OnPropertyChanged(nameof(POSCash)); } }
+        public string POSCash { get => _pOSCash; set => Set(ref _pOSCash, value); }
         private bool _dashManage;
-        public bool DashManage { get { return _dashManage; } set { _dashManage = value; OnPropertyChanged(nameof(DashManage)); } }
+        public bool DashManage { get => _dashManage; set => Set(ref _dashManage, value); }
         private bool _bIViewAdd;
-        public bool BIViewAdd { get { return _bIViewAdd; } set { _bIViewAdd = value; OnPropertyChanged(nameof(BIViewAdd)); } }
+        public bool BIViewAdd { get => _bIViewAdd; set => Set(ref _bIViewAdd, value); }
         private bool _bIViewEdit;
-        public bool BIViewEdit { get { return _bIViewEdit; } set { _bIViewEdit = value; OnPropertyChanged(nameof(BIViewEdit)); } }
+        public bool BIViewEdit { get => _bIViewEdit; set => Set(ref _bIViewEdit, value); }
         private bool _bIViewDelete;
-        public bool BIViewDelete { get { return _bIViewDelete; } set { _bIViewDelete = value; OnPropertyChanged(nameof(BIViewDelete)); } }
+        public bool BIViewDelete { get => _bIViewDelete; set => Set(ref _bIViewDelete, value); }
         private bool _aRChangeCustOnSO;
-        public bool ARChangeCustOnSO { get { return _aRChangeCustOnSO; } set { _aRChangeCustOnSO = value; OnPropertyChanged(nameof(ARChangeCustOnSO)); } }
+        public bool ARChangeCustOnSO { get => _aRChangeCustOnSO; set => Set(ref _aRChangeCustOnSO, value); }
         private bool _aRChangeCustOnSQ;
-        public bool ARChangeCustOnSQ { get { return _aRChangeCustOnSQ; } set { _aRChangeCustOnSQ = value; OnPropertyChanged(nameof(ARChangeCustOnSQ)); } }
+        public bool ARChangeCustOnSQ { get => _aRChangeCustOnSQ; set => Set(ref _aRChangeCustOnSQ, value); }
         private string _aRCreditRequestsRemove;
-        public string ARCreditRequestsRemove { get { return _aRCreditRequestsRemove; } set { _aRCreditRequestsRemove = value; OnPropertyChanged(nameof(ARCreditRequestsRemove)); } }
+        public string ARCreditRequestsRemove { get => _aRCreditRequestsRemove; set => Set(ref _aRCreditRequestsRemove, value); }
         private string _aROrdersRemove;
-        public string AROrdersRemove { get { return _aROrdersRemove; } set { _aROrdersRemove = value; OnPropertyChanged(nameof(AROrdersRemove)); } }
+        public string AROrdersRemove { get => _aROrdersRemove; set => Set(ref _aROrdersRemove, value); }
         private bool _wSProcessJobRemove;
-        public bool WSProcessJobRemove { get { return _wSProcessJobRemove; } set { _wSProcessJobRemove = value; OnPropertyChanged(nameof(WSProcessJobRemove)); } }
+        public bool WSProcessJobRemove { get => _wSProcessJobRemove; set => Set(ref _wSProcessJobRemove, value); }
         private string _aRQuotesRemove;
-        public string ARQuotesRemove { get { return _aRQuotesRemove; } set { _aRQuotesRemove = value; OnPropertyChanged(nameof(ARQuotesRemove)); } }
+        public string ARQuotesRemove { get => _aRQuotesRemove; set => Set(ref _aRQuotesRemove, value); }
         private bool _wSQuoteRemove;
-        public bool WSQuoteRemove { get { return _wSQuoteRemove; } set { _wSQuoteRemove = value; OnPropertyChanged(nameof(WSQuoteRemove)); } }
+        public bool WSQuoteRemove { get => _wSQuoteRemove; set => Set(ref _wSQuoteRemove, value); }
         private bool _aRChangeCenter;
-        public bool ARChangeCenter { get { return _aRChangeCenter; } set { _aRChangeCenter = value; OnPropertyChanged(nameof(ARChangeCenter)); } }
+        public bool ARChangeCenter { get => _aRChangeCenter; set => Set(ref _aRChangeCenter, value); }
         private bool _gLLRTranEntryType;
-        public bool GLLRTranEntryType { get { return _gLLRTranEntryType; } set { _gLLRTranEntryType = value; OnPropertyChanged(nameof(GLLRTranEntryType)); } }
+        public bool GLLRTranEntryType { get => _gLLRTranEntryType; set => Set(ref _gLLRTranEntryType, value); }
         private string _recReceiptsReversal;
-        public string RecReceiptsReversal { get { return _recReceiptsReversal; } set { _recReceiptsReversal = value; OnPropertyChanged(nameof(RecReceiptsReversal)); } }
+        public string RecReceiptsReversal { get => _recReceiptsReversal; set => Set(ref _recReceiptsReversal, value); }
         private bool _wSReceiptsReversal;
-        public bool WSReceiptsReversal { get { return _wSReceiptsReversal; } set { _wSReceiptsReversal = value; OnPropertyChanged(nameof(WSReceiptsReversal)); } }
+        public bool WSReceiptsReversal { get => _wSReceiptsReversal; set => Set(ref _wSReceiptsReversal, value); }
         private bool _wSPrintPreview;
-        public bool WSPrintPreview { get { return _wSPrintPreview; } set { _wSPrintPreview = value; OnPropertyChanged(nameof(WSPrintPreview)); } }
+        public bool WSPrintPreview { get => _wSPrintPreview; set => Set(ref _wSPrintPreview, value); }
         private bool _wSViewMarginPercentage;
-        public bool WSViewMarginPercentage { get { return _wSViewMarginPercentage; } set { _wSViewMarginPercentage = value; OnPropertyChanged(nameof(WSViewMarginPercentage)); } }
+        public bool WSViewMarginPercentage { get => _wSViewMarginPercentage; set => Set(ref _wSViewMarginPercentage, value); }
         private bool _wSCreditNote;
-        public bool WSCreditNote { get { return _wSCreditNote; } set { _wSCreditNote = value; OnPropertyChanged(nameof(WSCreditNote)); } }
+        public bool WSCreditNote { get => _wSCreditNote; set => Set(ref _wSCreditNote, value); }
         private bool _wSCreditRequest;
-        public bool WSCreditRequest { get { return _wSCreditRequest; } set { _wSCreditRequest = value; OnPropertyChanged(nameof(WSCreditRequest)); } }
+        public bool WSCreditRequest { get => _wSCreditRequest; set => Set(ref _wSCreditRequest, value); }
         private bool _wSCreditRequestsRemove;
-        public bool WSCreditRequestsRemove { get { return _wSCreditRequestsRemove; } set { _wSCreditRequestsRemove = value; OnPropertyChanged(nameof(WSCreditRequestsRemove)); } }
+        public bool WSCreditRequestsRemove { get => _wSCreditRequestsRemove; set => Set(ref _wSCreditRequestsRemove, value); }
         private bool _wSAllowCreditNotesAndRequestItems;
-        public bool WSAllowCreditNotesAndRequestItems { get { return _wSAllowCreditNotesAndRequestItems; } set { _wSAllowCreditNotesAndRequestItems = value; OnPropertyChanged(nameof(WSAllowCreditNotesAndRequestItems)); } }
+        public bool WSAllowCreditNotesAndRequestItems { get => _wSAllowCreditNotesAndRequestItems; set => Set(ref _wSAllowCreditNotesAndRequestItems, value); }
         private bool _wSReceipts;
-        public bool WSReceipts { get { return _wSReceipts; } set { _wSReceipts = value; OnPropertyChanged(nameof(WSReceipts)); } }
+        public bool WSReceipts { get => _wSReceipts; set => Set(ref _wSReceipts, value); }
         private string _pOS;
-        public string POS { get { return _pOS; } set { _pOS = value; OnPropertyChanged(nameof(POS)); } }
+        public string POS { get => _pOS; set => Set(ref _pOS, value); }
         private bool _pOSDrop;
-        public bool POSDrop { get { return _pOSDrop; } set { _pOSDrop = value; OnPropertyChanged(nameof(POSDrop)); } }
+        public bool POSDrop { get => _pOSDrop; set => Set(ref _pOSDrop, value); }
         private bool _pOSTerminalSetup;
-        public bool POSTerminalSetup { get { return _pOSTerminalSetup; } set { _pOSTerminalSetup = value; OnPropertyChanged(nameof(POSTerminalSetup)); } }
+        public bool POSTerminalSetup { get => _pOSTerminalSetup; set => Set(ref _pOSTerminalSetup, value); }
         private bool _pOSTerminalSetupList;
-        public bool POSTerminalSetupList { get { return _pOSTerminalSetupList; } set { _pOSTerminalSetupList = value; OnPropertyChanged(nameof(POSTerminalSetupList)); } }
+        public bool POSTerminalSetupList { get => _pOSTerminalSetupList; set => Set(ref _pOSTerminalSetupList, value); }
         private string _pOSProfileMenu;
-        public string POSProfileMenu { get { return _pOSProfileMenu; } set { _pOSProfileMenu = value; OnPropertyChanged(nameof(POSProfileMenu)); } }
-        private decimal _pOSEnableEditDiscount;
-        public decimal POSEnableEditDiscount { get { return _pOSEnableEditDiscount; } set { _pOSEnableEditDiscount = value; OnPropertyChanged(nameof(POSEnableEditDiscount)); } }
+        public string POSProfileMenu { get => _pOSProfileMenu; set => Set(ref _pOSProfileMenu, value); }
+        private bool _pOSEnableEditDiscount;
+        public bool POSEnableEditDiscount { get => _pOSEnableEditDiscount; set => Set(ref _pOSEnableEditDiscount, value); }
         private bool _aRChangeCustOnLB;
-        public bool ARChangeCustOnLB { get { return _aRChangeCustOnLB; } set { _aRChangeCustOnLB = value; OnPropertyChanged(nameof(ARChangeCustOnLB)); } }
+        public bool ARChangeCustOnLB { get => _aRChangeCustOnLB; set => Set(ref _aRChangeCustOnLB, value); }
         private bool _aRLaybyRemove;
-        public bool ARLaybyRemove { get { return _aRLaybyRemove; } set { _aRLaybyRemove = value; OnPropertyChanged(nameof(ARLaybyRemove)); } }
+        public bool ARLaybyRemove { get => _aRLaybyRemove; set => Set(ref _aRLaybyRemove, value); }
         private bool _aRCreditBlockLB;
-        public bool ARCreditBlockLB { get { return _aRCreditBlockLB; } set { _aRCreditBlockLB = value; OnPropertyChanged(nameof(ARCreditBlockLB)); } }
+        public bool ARCreditBlockLB { get => _aRCreditBlockLB; set => Set(ref _aRCreditBlockLB, value); }
         private bool _iBTBranchTransferOrder;
-        public bool IBTBranchTransferOrder { get { return _iBTBranchTransferOrder; } set { _iBTBranchTransferOrder = value; OnPropertyChanged(nameof(IBTBranchTransferOrder)); } }
+        public bool IBTBranchTransferOrder { get => _iBTBranchTransferOrder; set => Set(ref _iBTBranchTransferOrder, value); }
         private bool _iBTBranchTransfer;
-        public bool IBTBranchTransfer { get { return _iBTBranchTransfer; } set { _iBTBranchTransfer = value; OnPropertyChanged(nameof(IBTBranchTransfer)); } }
+        public bool IBTBranchTransfer { get => _iBTBranchTransfer; set => Set(ref _iBTBranchTransfer, value); }
         private bool _iBTBranchTransferReceipt;
-        public bool IBTBranchTransferReceipt { get { return _iBTBranchTransferReceipt; } set { _iBTBranchTransferReceipt = value; OnPropertyChanged(nameof(IBTBranchTransferReceipt)); } }
+        public bool IBTBranchTransferReceipt { get => _iBTBranchTransferReceipt; set => Set(ref _iBTBranchTransferReceipt, value); }
         private bool _iBTGoodsInTransitReport;
-        public bool IBTGoodsInTransitReport { get { return _iBTGoodsInTransitReport; } set { _iBTGoodsInTransitReport = value; OnPropertyChanged(nameof(IBTGoodsInTransitReport)); } }
+        public bool IBTGoodsInTransitReport { get => _iBTGoodsInTransitReport; set => Set(ref _iBTGoodsInTransitReport, value); }
         private bool _aRSoftBOMConfiguration;
-        public bool ARSoftBOMConfiguration { get { return _aRSoftBOMConfiguration; } set { _aRSoftBOMConfiguration = value; OnPropertyChanged(nameof(ARSoftBOMConfiguration)); } }
+        public bool ARSoftBOMConfiguration { get => _aRSoftBOMConfiguration; set => Set(ref _aRSoftBOMConfiguration, value); }
         private bool _fAAssets;
-        public bool FAAssets { get { return _fAAssets; } set { _fAAssets = value; OnPropertyChanged(nameof(FAAssets)); } }
+        public bool FAAssets { get => _fAAssets; set => Set(ref _fAAssets, value); }
         private string _wSQuoteNumber;
-        public string WSQuoteNumber { get { return _wSQuoteNumber; } set { _wSQuoteNumber = value; OnPropertyChanged(nameof(WSQuoteNumber)); } }
+        public string WSQuoteNumber { get => _wSQuoteNumber; set => Set(ref _wSQuoteNumber, value); }
         private string _wSPJBNumber;
-        public string WSPJBNumber { get { return _wSPJBNumber; } set { _wSPJBNumber = value; OnPropertyChanged(nameof(WSPJBNumber)); } }
+        public string WSPJBNumber { get => _wSPJBNumber; set => Set(ref _wSPJBNumber, value); }
         private string _wSIJBNumber;
-        public string WSIJBNumber { get { return _wSIJBNumber; } set { _wSIJBNumber = value; OnPropertyChanged(nameof(WSIJBNumber)); } }
+        public string WSIJBNumber { get => _wSIJBNumber; set => Set(ref _wSIJBNumber, value); }
         private string _wSWIPNumber;
-        public string WSWIPNumber { get { return _wSWIPNumber; } set { _wSWIPNumber = value; OnPropertyChanged(nameof(WSWIPNumber)); } }
+        public string WSWIPNumber { get => _wSWIPNumber; set => Set(ref _wSWIPNumber, value); }
         private bool _iRFinInvPurchaseTargets;
-        public bool IRFinInvPurchaseTargets { get { return _iRFinInvPurchaseTargets; } set { _iRFinInvPurchaseTargets = value; OnPropertyChanged(nameof(IRFinInvPurchaseTargets)); } }
+        public bool IRFinInvPurchaseTargets { get => _iRFinInvPurchaseTargets; set => Set(ref _iRFinInvPurchaseTargets, value); }
         private bool _aPPRBudOnPRApproval;
-        public bool APPRBudOnPRApproval { get { return _aPPRBudOnPRApproval; } set { _aPPRBudOnPRApproval = value; OnPropertyChanged(nameof(APPRBudOnPRApproval)); } }
+        public bool APPRBudOnPRApproval { get => _aPPRBudOnPRApproval; set => Set(ref _aPPRBudOnPRApproval, value); }
         private bool _aPBudgetAnalysis;
-        public bool APBudgetAnalysis { get { return _aPBudgetAnalysis; } set { _aPBudgetAnalysis = value; OnPropertyChanged(nameof(APBudgetAnalysis)); } }
+        public bool APBudgetAnalysis { get => _aPBudgetAnalysis; set => Set(ref _aPBudgetAnalysis, value); }
         private bool _pOSEFDRegisterSetup;
-        public bool POSEFDRegisterSetup { get { return _pOSEFDRegisterSetup; } set { _pOSEFDRegisterSetup = value; OnPropertyChanged(nameof(POSEFDRegisterSetup)); } }
+        public bool POSEFDRegisterSetup { get => _pOSEFDRegisterSetup; set => Set(ref _pOSEFDRegisterSetup, value); }
         private bool _mFBOMBlockDesc;
-        public bool MFBOMBlockDesc { get { return _mFBOMBlockDesc; } set { _mFBOMBlockDesc = value; OnPropertyChanged(nameof(MFBOMBlockDesc)); } }
+        public bool MFBOMBlockDesc { get => _mFBOMBlockDesc; set => Set(ref _mFBOMBlockDesc, value); }
         private bool _overBudgetReq;
-        public bool OverBudgetReq { get { return _overBudgetReq; } set { _overBudgetReq = value; OnPropertyChanged(nameof(OverBudgetReq)); } }
+        public bool OverBudgetReq { get => _overBudgetReq; set => Set(ref _overBudgetReq, value); }
         private bool _nonBudgetReq;
-        public bool NonBudgetReq { get { return _nonBudgetReq; } set { _nonBudgetReq = value; OnPropertyChanged(nameof(NonBudgetReq)); } }
+        public bool NonBudgetReq { get => _nonBudgetReq; set => Set(ref _nonBudgetReq, value); }
         private bool _materialProfile;
-        public bool MaterialProfile { get { return _materialProfile; } set { _materialProfile = value; OnPropertyChanged(nameof(MaterialProfile)); } }
+        public bool MaterialProfile { get => _materialProfile; set => Set(ref _materialProfile, value); }
         private bool _cRMTaskListing;
-        public bool CRMTaskListing { get { return _cRMTaskListing; } set { _cRMTaskListing = value; OnPropertyChanged(nameof(CRMTaskListing)); } }
+        public bool CRMTaskListing { get => _cRMTaskListing; set => Set(ref _cRMTaskListing, value); }
         private bool _cRMOverdueTask;
-        public bool CRMOverdueTask { get { return _cRMOverdueTask; } set { _cRMOverdueTask = value; OnPropertyChanged(nameof(CRMOverdueTask)); } }
+        public bool CRMOverdueTask { get => _cRMOverdueTask; set => Set(ref _cRMOverdueTask, value); }
         private bool _cRMStatusGroups;
-        public bool CRMStatusGroups { get { return _cRMStatusGroups; } set { _cRMStatusGroups = value; OnPropertyChanged(nameof(CRMStatusGroups)); } }
+        public bool CRMStatusGroups { get => _cRMStatusGroups; set => Set(ref _cRMStatusGroups, value); }
         private bool _cRMProductivity;
-        public bool CRMProductivity { get { return _cRMProductivity; } set { _cRMProductivity = value; OnPropertyChanged(nameof(CRMProductivity)); } }
+        public bool CRMProductivity { get => _cRMProductivity; set => Set(ref _cRMProductivity, value); }
         private bool _hasAnyCRMReport;
-        public bool HasAnyCRMReport { get { return _hasAnyCRMReport; } set { _hasAnyCRMReport = value; OnPropertyChanged(nameof(HasAnyCRMReport)); } }
+        public bool HasAnyCRMReport { get => _hasAnyCRMReport; set => Set(ref _hasAnyCRMReport, value); }
         private bool _cashBook;
-        public bool CashBook { get { return _cashBook; } set { _cashBook = value; OnPropertyChanged(nameof(CashBook)); } }
+        public bool CashBook { get => _cashBook; set => Set(ref _cashBook, value); }
         private bool _recPayJournal;
-        public bool RecPayJournal { get { return _recPayJournal; } set { _recPayJournal = value; OnPropertyChanged(nameof(RecPayJournal)); } }
+        public bool RecPayJournal { get => _recPayJournal; set => Set(ref _recPayJournal, value); }
         private bool _journal;
-        public bool Journal { get { return _journal; } set { _journal = value; OnPropertyChanged(nameof(Journal)); } }
+        public bool Journal { get => _journal; set => Set(ref _journal, value); }
         private bool _mobileUserLoginHistory;
-        public bool MobileUserLoginHistory { get { return _mobileUserLoginHistory; } set { _mobileUserLoginHistory = value; OnPropertyChanged(nameof(MobileUserLoginHistory)); } }
+        public bool MobileUserLoginHistory { get => _mobileUserLoginHistory; set => Set(ref _mobileUserLoginHistory, value); }
         private bool _eSDSetupRegistration;
-        public bool ESDSetupRegistration { get { return _eSDSetupRegistration; } set { _eSDSetupRegistration = value; OnPropertyChanged(nameof(ESDSetupRegistration)); } }
+        public bool ESDSetupRegistration { get => _eSDSetupRegistration; set => Set(ref _eSDSetupRegistration, value); }
         private bool _userRegDetails;
-        public bool UserRegDetails { get { return _userRegDetails; } set { _userRegDetails = value; OnPropertyChanged(nameof(UserRegDetails)); } }
+        public bool UserRegDetails { get => _userRegDetails; set => Set(ref _userRegDetails, value); }
         private bool _isMobileUser;
-        public bool IsMobileUser { get { return _isMobileUser; } set { _isMobileUser = value; OnPropertyChanged(nameof(IsMobileUser)); } }
+        public bool IsMobileUser { get => _isMobileUser; set => Set(ref _isMobileUser, value); }
         private bool _isMonitorSalespersonsTracking;
-        public bool IsMonitorSalespersonsTracking { get { return _isMonitorSalespersonsTracking; } set { _isMonitorSalespersonsTracking = value; OnPropertyChanged(nameof(IsMonitorSalespersonsTracking)); } }
+        public bool IsMonitorSalespersonsTracking { get => _isMonitorSalespersonsTracking; set => Set(ref _isMonitorSalespersonsTracking, value); }
         private bool _isMobileSalesOrder;
-        public bool IsMobileSalesOrder { get { return _isMobileSalesOrder; } set { _isMobileSalesOrder = value; OnPropertyChanged(nameof(IsMobileSalesOrder)); } }
+        public bool IsMobileSalesOrder { get => _isMobileSalesOrder; set => Set(ref _isMobileSalesOrder, value); }
         private bool _isMobileSalesQuote;
-        public bool IsMobileSalesQuote { get { return _isMobileSalesQuote; } set { _isMobileSalesQuote = value; OnPropertyChanged(nameof(IsMobileSalesQuote)); } }
+        public bool IsMobileSalesQuote { get => _isMobileSalesQuote; set => Set(ref _isMobileSalesQuote, value); }
         private bool _isMobileFreehandQuote;
-        public bool IsMobileFreehandQuote { get { return _isMobileFreehandQuote; } set { _isMobileFreehandQuote = value; OnPropertyChanged(nameof(IsMobileFreehandQuote)); } }
+        public bool IsMobileFreehandQuote { get => _isMobileFreehandQuote; set => Set(ref _isMobileFreehandQuote, value); }
         private bool _isMobileCRMActivities;
-        public bool IsMobileCRMActivities { get { return _isMobileCRMActivities; } set { _isMobileCRMActivities = value; OnPropertyChanged(nameof(IsMobileCRMActivities)); } }
+        public bool IsMobileCRMActivities { get => _isMobileCRMActivities; set => Set(ref _isMobileCRMActivities, value); }
         private bool _isMobileCapturePOD;
-        public bool IsMobileCapturePOD { get { return _isMobileCapturePOD; } set { _isMobileCapturePOD = value; OnPropertyChanged(nameof(IsMobileCapturePOD)); } }
+        public bool IsMobileCapturePOD { get => _isMobileCapturePOD; set => Set(ref _isMobileCapturePOD, value); }
         private bool _isMobileCustomers;
-        public bool IsMobileCustomers { get { return _isMobileCustomers; } set { _isMobileCustomers = value; OnPropertyChanged(nameof(IsMobileCustomers)); } }
+        public bool IsMobileCustomers { get => _isMobileCustomers; set => Set(ref _isMobileCustomers, value); }
         private bool _isMobileExpenseClaims;
-        public bool IsMobileExpenseClaims { get { return _isMobileExpenseClaims; } set { _isMobileExpenseClaims = value; OnPropertyChanged(nameof(IsMobileExpenseClaims)); } }
+        public bool IsMobileExpenseClaims { get => _isMobileExpenseClaims; set => Set(ref _isMobileExpenseClaims, value); }
         private bool _isMobileDeliveryAdvice;
-        public bool IsMobileDeliveryAdvice { get { return _isMobileDeliveryAdvice; } set { _isMobileDeliveryAdvice = value; OnPropertyChanged(nameof(IsMobileDeliveryAdvice)); } }
+        public bool IsMobileDeliveryAdvice { get => _isMobileDeliveryAdvice; set => Set(ref _isMobileDeliveryAdvice, value); }
         private bool _isMobileEnuiriesByItem;
-        public bool IsMobileEnuiriesByItem { get { return _isMobileEnuiriesByItem; } set { _isMobileEnuiriesByItem = value; OnPropertyChanged(nameof(IsMobileEnuiriesByItem)); } }
+        public bool IsMobileEnuiriesByItem { get => _isMobileEnuiriesByItem; set => Set(ref _isMobileEnuiriesByItem, value); }
         private bool _isMobileEnuiriesByLocation;
-        public bool IsMobileEnuiriesByLocation { get { return _isMobileEnuiriesByLocation; } set { _isMobileEnuiriesByLocation = value; OnPropertyChanged(nameof(IsMobileEnuiriesByLocation)); } }
+        public bool IsMobileEnuiriesByLocation { get => _isMobileEnuiriesByLocation; set => Set(ref _isMobileEnuiriesByLocation, value); }
         private bool _isMobileWarehouseTransfer;
-        public bool IsMobileWarehouseTransfer { get { return _isMobileWarehouseTransfer; } set { _isMobileWarehouseTransfer = value; OnPropertyChanged(nameof(IsMobileWarehouseTransfer)); } }
+        public bool IsMobileWarehouseTransfer { get => _isMobileWarehouseTransfer; set => Set(ref _isMobileWarehouseTransfer, value); }
         private bool _isMobileBinTransfer;
-        public bool IsMobileBinTransfer { get { return _isMobileBinTransfer; } set { _isMobileBinTransfer = value; OnPropertyChanged(nameof(IsMobileBinTransfer)); } }
+        public bool IsMobileBinTransfer { get => _isMobileBinTransfer; set => Set(ref _isMobileBinTransfer, value); }
         private bool _isMobileGoodsReceiving;
-        public bool IsMobileGoodsReceiving { get { return _isMobileGoodsReceiving; } set { _isMobileGoodsReceiving = value; OnPropertyChanged(nameof(IsMobileGoodsReceiving)); } }
+        public bool IsMobileGoodsReceiving { get => _isMobileGoodsReceiving; set => Set(ref _isMobileGoodsReceiving, value); }
         private bool _isMobileStockCount;
-        public bool IsMobileStockCount { get { return _isMobileStockCount; } set { _isMobileStockCount = value; OnPropertyChanged(nameof(IsMobileStockCount)); } }
+        public bool IsMobileStockCount { get => _isMobileStockCount; set => Set(ref _isMobileStockCount, value); }
         private bool _isMobilePutAway;
-        public bool IsMobilePutAway { get { return _isMobilePutAway; } set { _isMobilePutAway = value; OnPropertyChanged(nameof(IsMobilePutAway)); } }
+        public bool IsMobilePutAway { get => _isMobilePutAway; set => Set(ref _isMobilePutAway, value); }
         private bool _isMobileStockPick;
-        public bool IsMobileStockPick { get { return _isMobileStockPick; } set { _isMobileStockPick = value; OnPropertyChanged(nameof(IsMobileStockPick)); } }
+        public bool IsMobileStockPick { get => _isMobileStockPick; set => Set(ref _isMobileStockPick, value); }
         private bool _isMobileJobWorkCentreTransfer;
-        public bool IsMobileJobWorkCentreTransfer { get { return _isMobileJobWorkCentreTransfer; } set { _isMobileJobWorkCentreTransfer = value; OnPropertyChanged(nameof(IsMobileJobWorkCentreTransfer)); } }
+        public bool IsMobileJobWorkCentreTransfer { get => _isMobileJobWorkCentreTransfer; set => Set(ref _isMobileJobWorkCentreTransfer, value); }
         private bool _isMobileInventoryIssue;
-        public bool IsMobileInventoryIssue { get { return _isMobileInventoryIssue; } set { _isMobileInventoryIssue = value; OnPropertyChanged(nameof(IsMobileInventoryIssue)); } }
+        public bool IsMobileInventoryIssue { get => _isMobileInventoryIssue; set => Set(ref _isMobileInventoryIssue, value); }
         private bool _isMobileWSCreateQuotation;
-        public bool IsMobileWSCreateQuotation { get { return _isMobileWSCreateQuotation; } set { _isMobileWSCreateQuotation = value; OnPropertyChanged(nameof(IsMobileWSCreateQuotation)); } }
+        public bool IsMobileWSCreateQuotation { get => _isMobileWSCreateQuotation; set => Set(ref _isMobileWSCreateQuotation, value); }
         private bool _isMobileWSProcessJob;
-        public bool IsMobileWSProcessJob { get { return _isMobileWSProcessJob; } set { _isMobileWSProcessJob = value; OnPropertyChanged(nameof(IsMobileWSProcessJob)); } }
+        public bool IsMobileWSProcessJob { get => _isMobileWSProcessJob; set => Set(ref _isMobileWSProcessJob, value); }
         private bool _isMobileWSSchedule;
-        public bool IsMobileWSSchedule { get { return _isMobileWSSchedule; } set { _isMobileWSSchedule = value; OnPropertyChanged(nameof(IsMobileWSSchedule)); } }
+        public bool IsMobileWSSchedule { get => _isMobileWSSchedule; set => Set(ref _isMobileWSSchedule, value); }
         private bool _isMobileWSInventoryIssue;
-        public bool IsMobileWSInventoryIssue { get { return _isMobileWSInventoryIssue; } set { _isMobileWSInventoryIssue = value; OnPropertyChanged(nameof(IsMobileWSInventoryIssue)); } }
+        public bool IsMobileWSInventoryIssue { get => _isMobileWSInventoryIssue; set => Set(ref _isMobileWSInventoryIssue, value); }
         private bool _isMobileProcuPurchaseRequisitions;
-        public bool IsMobileProcuPurchaseRequisitions { get { return _isMobileProcuPurchaseRequisitions; } set { _isMobileProcuPurchaseRequisitions = value; OnPropertyChanged(nameof(IsMobileProcuPurchaseRequisitions)); } }
+        public bool IsMobileProcuPurchaseRequisitions { get => _isMobileProcuPurchaseRequisitions; set => Set(ref _isMobileProcuPurchaseRequisitions, value); }
         private bool _isMobileProcuPurchaseOrder;
-        public bool IsMobileProcuPurchaseOrder { get { return _isMobileProcuPurchaseOrder; } set { _isMobileProcuPurchaseOrder = value; OnPropertyChanged(nameof(IsMobileProcuPurchaseOrder)); } }
+        public bool IsMobileProcuPurchaseOrder { get => _isMobileProcuPurchaseOrder; set => Set(ref _isMobileProcuPurchaseOrder, value); }
         private bool _isMobileWSServiceableItem;
-        public bool IsMobileWSServiceableItem { get { return _isMobileWSServiceableItem; } set { _isMobileWSServiceableItem = value; OnPropertyChanged(nameof(IsMobileWSServiceableItem)); } }
+        public bool IsMobileWSServiceableItem { get => _isMobileWSServiceableItem; set => Set(ref _isMobileWSServiceableItem, value); }
         private bool _wSServiceHistory;
-        public bool WSServiceHistory { get { return _wSServiceHistory; } set { _wSServiceHistory = value; OnPropertyChanged(nameof(WSServiceHistory)); } }
+        public bool WSServiceHistory { get => _wSServiceHistory; set => Set(ref _wSServiceHistory, value); }
         private bool _mFReverseJobs;
-        public bool MFReverseJobs { get { return _mFReverseJobs; } set { _mFReverseJobs = value; OnPropertyChanged(nameof(MFReverseJobs)); } }
+        public bool MFReverseJobs { get => _mFReverseJobs; set => Set(ref _mFReverseJobs, value); }
         private decimal _mFReverseJobEditQty;
-        public decimal MFReverseJobEditQty { get { return _mFReverseJobEditQty; } set { _mFReverseJobEditQty = value; OnPropertyChanged(nameof(MFReverseJobEditQty)); } }
+        public decimal MFReverseJobEditQty { get => _mFReverseJobEditQty; set => Set(ref _mFReverseJobEditQty, value); }
         private bool _wRShipmentReport;
-        public bool WRShipmentReport { get { return _wRShipmentReport; } set { _wRShipmentReport = value; OnPropertyChanged(nameof(WRShipmentReport)); } }
+        public bool WRShipmentReport { get => _wRShipmentReport; set => Set(ref _wRShipmentReport, value); }
         private bool _isMobileSalesInvoice;
-        public bool IsMobileSalesInvoice { get { return _isMobileSalesInvoice; } set { _isMobileSalesInvoice = value; OnPropertyChanged(nameof(IsMobileSalesInvoice)); } }
+        public bool IsMobileSalesInvoice { get => _isMobileSalesInvoice; set => Set(ref _isMobileSalesInvoice, value); }
         private bool _isMobileCreditNoteApproval;
-        public bool IsMobileCreditNoteApproval { get { return _isMobileCreditNoteApproval; } set { _isMobileCreditNoteApproval = value; OnPropertyChanged(nameof(IsMobileCreditNoteApproval)); } }
+        public bool IsMobileCreditNoteApproval { get => _isMobileCreditNoteApproval; set => Set(ref _isMobileCreditNoteApproval, value); }
         private bool _isEditComponentCost;
-        public bool IsEditComponentCost { get { return _isEditComponentCost; } set { _isEditComponentCost = value; OnPropertyChanged(nameof(IsEditComponentCost)); } }
+        public bool IsEditComponentCost { get => _isEditComponentCost; set => Set(ref _isEditComponentCost, value); }
         private bool _isMobileFinance;
-        public bool IsMobileFinance { get { return _isMobileFinance; } set { _isMobileFinance = value; OnPropertyChanged(nameof(IsMobileFinance)); } }
+        public bool IsMobileFinance { get => _isMobileFinance; set => Set(ref _isMobileFinance, value); }
         private bool _mFBOMItemCostsOnReport;
-        public bool MFBOMItemCostsOnReport { get { return _mFBOMItemCostsOnReport; } set { _mFBOMItemCostsOnReport = value; OnPropertyChanged(nameof(MFBOMItemCostsOnReport)); } }
+        public bool MFBOMItemCostsOnReport { get => _mFBOMItemCostsOnReport; set => Set(ref _mFBOMItemCostsOnReport, value); }
         private bool _isGLApprovalAdjusment;
-        public bool IsGLApprovalAdjusment { get { return _isGLApprovalAdjusment; } set { _isGLApprovalAdjusment = value; OnPropertyChanged(nameof(IsGLApprovalAdjusment)); } }
+        public bool IsGLApprovalAdjusment { get => _isGLApprovalAdjusment; set => Set(ref _isGLApprovalAdjusment, value); }
         private bool _pOSDrawerGroups;
-        public bool POSDrawerGroups { get { return _pOSDrawerGroups; } set { _pOSDrawerGroups = value; OnPropertyChanged(nameof(POSDrawerGroups)); } }
+        public bool POSDrawerGroups { get => _pOSDrawerGroups; set => Set(ref _pOSDrawerGroups, value); }
     }
 
     public partial class UserPickerSalesCyclesEntity : BaseEntity
     {
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private bool _isActive;
-        public bool IsActive { get { return _isActive; } set { _isActive = value; OnPropertyChanged(nameof(IsActive)); } }
+        public bool IsActive { get => _isActive; set => Set(ref _isActive, value); }
     }
 
     public partial class UserStatasticsEntity : BaseEntity
     {
         private string _journalEntUserCount;
-        public string JournalEntUserCount { get { return _journalEntUserCount; } set { _journalEntUserCount = value; OnPropertyChanged(nameof(JournalEntUserCount)); } }
+        public string JournalEntUserCount { get => _journalEntUserCount; set => Set(ref _journalEntUserCount, value); }
         private string _journalEntAllCount;
-        public string JournalEntAllCount { get { return _journalEntAllCount; } set { _journalEntAllCount = value; OnPropertyChanged(nameof(JournalEntAllCount)); } }
+        public string JournalEntAllCount { get => _journalEntAllCount; set => Set(ref _journalEntAllCount, value); }
         private string _journalCBUserCount;
-        public string JournalCBUserCount { get { return _journalCBUserCount; } set { _journalCBUserCount = value; OnPropertyChanged(nameof(JournalCBUserCount)); } }
+        public string JournalCBUserCount { get => _journalCBUserCount; set => Set(ref _journalCBUserCount, value); }
         private string _journalCBAllCount;
-        public string JournalCBAllCount { get { return _journalCBAllCount; } set { _journalCBAllCount = value; OnPropertyChanged(nameof(JournalCBAllCount)); } }
+        public string JournalCBAllCount { get => _journalCBAllCount; set => Set(ref _journalCBAllCount, value); }
         private string _orderDocQUserCount;
-        public string OrderDocQUserCount { get { return _orderDocQUserCount; } set { _orderDocQUserCount = value; OnPropertyChanged(nameof(OrderDocQUserCount)); } }
+        public string OrderDocQUserCount { get => _orderDocQUserCount; set => Set(ref _orderDocQUserCount, value); }
         private string _orderDocQAllCount;
-        public string OrderDocQAllCount { get { return _orderDocQAllCount; } set { _orderDocQAllCount = value; OnPropertyChanged(nameof(OrderDocQAllCount)); } }
+        public string OrderDocQAllCount { get => _orderDocQAllCount; set => Set(ref _orderDocQAllCount, value); }
         private string _orderUserCount;
-        public string OrderUserCount { get { return _orderUserCount; } set { _orderUserCount = value; OnPropertyChanged(nameof(OrderUserCount)); } }
+        public string OrderUserCount { get => _orderUserCount; set => Set(ref _orderUserCount, value); }
         private string _orderAllCount;
-        public string OrderAllCount { get { return _orderAllCount; } set { _orderAllCount = value; OnPropertyChanged(nameof(OrderAllCount)); } }
+        public string OrderAllCount { get => _orderAllCount; set => Set(ref _orderAllCount, value); }
         private string _orderUserCount1;
-        public string OrderUserCount1 { get { return _orderUserCount1; } set { _orderUserCount1 = value; OnPropertyChanged(nameof(OrderUserCount1)); } }
+        public string OrderUserCount1 { get => _orderUserCount1; set => Set(ref _orderUserCount1, value); }
         private string _orderAllCount1;
-        public string OrderAllCount1 { get { return _orderAllCount1; } set { _orderAllCount1 = value; OnPropertyChanged(nameof(OrderAllCount1)); } }
+        public string OrderAllCount1 { get => _orderAllCount1; set => Set(ref _orderAllCount1, value); }
         private string _delAdvUserCount;
-        public string DelAdvUserCount { get { return _delAdvUserCount; } set { _delAdvUserCount = value; OnPropertyChanged(nameof(DelAdvUserCount)); } }
+        public string DelAdvUserCount { get => _delAdvUserCount; set => Set(ref _delAdvUserCount, value); }
         private string _delAdvAllCount;
-        public string DelAdvAllCount { get { return _delAdvAllCount; } set { _delAdvAllCount = value; OnPropertyChanged(nameof(DelAdvAllCount)); } }
+        public string DelAdvAllCount { get => _delAdvAllCount; set => Set(ref _delAdvAllCount, value); }
         private string _invoiceUserCount;
-        public string InvoiceUserCount { get { return _invoiceUserCount; } set { _invoiceUserCount = value; OnPropertyChanged(nameof(InvoiceUserCount)); } }
+        public string InvoiceUserCount { get => _invoiceUserCount; set => Set(ref _invoiceUserCount, value); }
         private string _invoiceAllCount;
-        public string InvoiceAllCount { get { return _invoiceAllCount; } set { _invoiceAllCount = value; OnPropertyChanged(nameof(InvoiceAllCount)); } }
+        public string InvoiceAllCount { get => _invoiceAllCount; set => Set(ref _invoiceAllCount, value); }
         private string _custPayUserCount;
-        public string CustPayUserCount { get { return _custPayUserCount; } set { _custPayUserCount = value; OnPropertyChanged(nameof(CustPayUserCount)); } }
+        public string CustPayUserCount { get => _custPayUserCount; set => Set(ref _custPayUserCount, value); }
         private string _custPayAllCount;
-        public string CustPayAllCount { get { return _custPayAllCount; } set { _custPayAllCount = value; OnPropertyChanged(nameof(CustPayAllCount)); } }
+        public string CustPayAllCount { get => _custPayAllCount; set => Set(ref _custPayAllCount, value); }
         private string _orderDocPUserCount;
-        public string OrderDocPUserCount { get { return _orderDocPUserCount; } set { _orderDocPUserCount = value; OnPropertyChanged(nameof(OrderDocPUserCount)); } }
+        public string OrderDocPUserCount { get => _orderDocPUserCount; set => Set(ref _orderDocPUserCount, value); }
         private string _orderDocPAllCount;
-        public string OrderDocPAllCount { get { return _orderDocPAllCount; } set { _orderDocPAllCount = value; OnPropertyChanged(nameof(OrderDocPAllCount)); } }
+        public string OrderDocPAllCount { get => _orderDocPAllCount; set => Set(ref _orderDocPAllCount, value); }
         private string _orderDocUserCount;
-        public string OrderDocUserCount { get { return _orderDocUserCount; } set { _orderDocUserCount = value; OnPropertyChanged(nameof(OrderDocUserCount)); } }
+        public string OrderDocUserCount { get => _orderDocUserCount; set => Set(ref _orderDocUserCount, value); }
         private string _orderDocAllCount;
-        public string OrderDocAllCount { get { return _orderDocAllCount; } set { _orderDocAllCount = value; OnPropertyChanged(nameof(OrderDocAllCount)); } }
+        public string OrderDocAllCount { get => _orderDocAllCount; set => Set(ref _orderDocAllCount, value); }
         private string _orderDocPGUserCount;
-        public string OrderDocPGUserCount { get { return _orderDocPGUserCount; } set { _orderDocPGUserCount = value; OnPropertyChanged(nameof(OrderDocPGUserCount)); } }
+        public string OrderDocPGUserCount { get => _orderDocPGUserCount; set => Set(ref _orderDocPGUserCount, value); }
         private string _orderDocPGAllCount;
-        public string OrderDocPGAllCount { get { return _orderDocPGAllCount; } set { _orderDocPGAllCount = value; OnPropertyChanged(nameof(OrderDocPGAllCount)); } }
+        public string OrderDocPGAllCount { get => _orderDocPGAllCount; set => Set(ref _orderDocPGAllCount, value); }
         private string _invDocUserCount;
-        public string InvDocUserCount { get { return _invDocUserCount; } set { _invDocUserCount = value; OnPropertyChanged(nameof(InvDocUserCount)); } }
+        public string InvDocUserCount { get => _invDocUserCount; set => Set(ref _invDocUserCount, value); }
         private string _invDocAllCount;
-        public string InvDocAllCount { get { return _invDocAllCount; } set { _invDocAllCount = value; OnPropertyChanged(nameof(InvDocAllCount)); } }
+        public string InvDocAllCount { get => _invDocAllCount; set => Set(ref _invDocAllCount, value); }
         private string _vendUserCount;
-        public string VendUserCount { get { return _vendUserCount; } set { _vendUserCount = value; OnPropertyChanged(nameof(VendUserCount)); } }
+        public string VendUserCount { get => _vendUserCount; set => Set(ref _vendUserCount, value); }
         private string _vendAllCount;
-        public string VendAllCount { get { return _vendAllCount; } set { _vendAllCount = value; OnPropertyChanged(nameof(VendAllCount)); } }
+        public string VendAllCount { get => _vendAllCount; set => Set(ref _vendAllCount, value); }
     }
 
     public partial class UtilityAccountEntity : BaseEntity
     {
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private int _accType;
-        public int AccType { get { return _accType; } set { _accType = value; OnPropertyChanged(nameof(AccType)); } }
+        public int AccType { get => _accType; set => Set(ref _accType, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private int _accClass;
-        public int AccClass { get { return _accClass; } set { _accClass = value; OnPropertyChanged(nameof(AccClass)); } }
+        public int AccClass { get => _accClass; set => Set(ref _accClass, value); }
         private string _pPGLNumber;
-        public string PPGLNumber { get { return _pPGLNumber; } set { _pPGLNumber = value; OnPropertyChanged(nameof(PPGLNumber)); } }
+        public string PPGLNumber { get => _pPGLNumber; set => Set(ref _pPGLNumber, value); }
         private string _pPDesc;
-        public string PPDesc { get { return _pPDesc; } set { _pPDesc = value; OnPropertyChanged(nameof(PPDesc)); } }
+        public string PPDesc { get => _pPDesc; set => Set(ref _pPDesc, value); }
         private string _pPAccClass;
-        public string PPAccClass { get { return _pPAccClass; } set { _pPAccClass = value; OnPropertyChanged(nameof(PPAccClass)); } }
+        public string PPAccClass { get => _pPAccClass; set => Set(ref _pPAccClass, value); }
         private bool _subAccount;
-        public bool SubAccount { get { return _subAccount; } set { _subAccount = value; OnPropertyChanged(nameof(SubAccount)); } }
+        public bool SubAccount { get => _subAccount; set => Set(ref _subAccount, value); }
         private int _groupCode;
-        public int GroupCode { get { return _groupCode; } set { _groupCode = value; OnPropertyChanged(nameof(GroupCode)); } }
+        public int GroupCode { get => _groupCode; set => Set(ref _groupCode, value); }
         private bool _bank;
-        public bool Bank { get { return _bank; } set { _bank = value; OnPropertyChanged(nameof(Bank)); } }
+        public bool Bank { get => _bank; set => Set(ref _bank, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
     }
 
     public partial class UtilityAccountSetEntity : BaseEntity
     {
         private string _gLRevenue;
-        public string GLRevenue { get { return _gLRevenue; } set { _gLRevenue = value; OnPropertyChanged(nameof(GLRevenue)); } }
+        public string GLRevenue { get => _gLRevenue; set => Set(ref _gLRevenue, value); }
         private string _gLExpCOGS;
-        public string GLExpCOGS { get { return _gLExpCOGS; } set { _gLExpCOGS = value; OnPropertyChanged(nameof(GLExpCOGS)); } }
+        public string GLExpCOGS { get => _gLExpCOGS; set => Set(ref _gLExpCOGS, value); }
         private string _acctSet;
-        public string AcctSet { get { return _acctSet; } set { _acctSet = value; OnPropertyChanged(nameof(AcctSet)); } }
+        public string AcctSet { get => _acctSet; set => Set(ref _acctSet, value); }
         private string _gLAsset;
-        public string GLAsset { get { return _gLAsset; } set { _gLAsset = value; OnPropertyChanged(nameof(GLAsset)); } }
+        public string GLAsset { get => _gLAsset; set => Set(ref _gLAsset, value); }
         private string _gLVariance;
-        public string GLVariance { get { return _gLVariance; } set { _gLVariance = value; OnPropertyChanged(nameof(GLVariance)); } }
+        public string GLVariance { get => _gLVariance; set => Set(ref _gLVariance, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private string _acctSetNew;
-        public string AcctSetNew { get { return _acctSetNew; } set { _acctSetNew = value; OnPropertyChanged(nameof(AcctSetNew)); } }
+        public string AcctSetNew { get => _acctSetNew; set => Set(ref _acctSetNew, value); }
         private bool _service;
-        public bool Service { get { return _service; } set { _service = value; OnPropertyChanged(nameof(Service)); } }
+        public bool Service { get => _service; set => Set(ref _service, value); }
     }
 
     public partial class UtilityAccountSetsUnassignedEntity : BaseEntity
     {
         private string _gLRevenue;
-        public string GLRevenue { get { return _gLRevenue; } set { _gLRevenue = value; OnPropertyChanged(nameof(GLRevenue)); } }
+        public string GLRevenue { get => _gLRevenue; set => Set(ref _gLRevenue, value); }
         private string _gLExpCOGS;
-        public string GLExpCOGS { get { return _gLExpCOGS; } set { _gLExpCOGS = value; OnPropertyChanged(nameof(GLExpCOGS)); } }
+        public string GLExpCOGS { get => _gLExpCOGS; set => Set(ref _gLExpCOGS, value); }
         private string _acctSet;
-        public string AcctSet { get { return _acctSet; } set { _acctSet = value; OnPropertyChanged(nameof(AcctSet)); } }
+        public string AcctSet { get => _acctSet; set => Set(ref _acctSet, value); }
         private string _gLVariance;
-        public string GLVariance { get { return _gLVariance; } set { _gLVariance = value; OnPropertyChanged(nameof(GLVariance)); } }
+        public string GLVariance { get => _gLVariance; set => Set(ref _gLVariance, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
         private string _assign;
-        public string Assign { get { return _assign; } set { _assign = value; OnPropertyChanged(nameof(Assign)); } }
+        public string Assign { get => _assign; set => Set(ref _assign, value); }
     }
 
     public partial class UtilityCurrencyEntity : BaseEntity
     {
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _pPCurrency;
-        public string PPCurrency { get { return _pPCurrency; } set { _pPCurrency = value; OnPropertyChanged(nameof(PPCurrency)); } }
+        public string PPCurrency { get => _pPCurrency; set => Set(ref _pPCurrency, value); }
     }
 
     public partial class UtilityCustomerCatEntity : BaseEntity
     {
         private string _custCategory;
-        public string CustCategory { get { return _custCategory; } set { _custCategory = value; OnPropertyChanged(nameof(CustCategory)); } }
+        public string CustCategory { get => _custCategory; set => Set(ref _custCategory, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
     }
 
     public partial class UtilityCustomerEntity : BaseEntity
     {
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private decimal _creditLimit;
-        public decimal CreditLimit { get { return _creditLimit; } set { _creditLimit = value; OnPropertyChanged(nameof(CreditLimit)); } }
+        public decimal CreditLimit { get => _creditLimit; set => Set(ref _creditLimit, value); }
         private bool _creditCtrl;
-        public bool CreditCtrl { get { return _creditCtrl; } set { _creditCtrl = value; OnPropertyChanged(nameof(CreditCtrl)); } }
+        public bool CreditCtrl { get => _creditCtrl; set => Set(ref _creditCtrl, value); }
         private bool _creditHold;
-        public bool CreditHold { get { return _creditHold; } set { _creditHold = value; OnPropertyChanged(nameof(CreditHold)); } }
+        public bool CreditHold { get => _creditHold; set => Set(ref _creditHold, value); }
         private string _custCategory;
-        public string CustCategory { get { return _custCategory; } set { _custCategory = value; OnPropertyChanged(nameof(CustCategory)); } }
+        public string CustCategory { get => _custCategory; set => Set(ref _custCategory, value); }
         private DateTime _since;
-        public DateTime Since { get { return _since; } set { _since = value; OnPropertyChanged(nameof(Since)); } }
+        public DateTime Since { get => _since; set => Set(ref _since, value); }
         private DateTime _updated;
-        public DateTime Updated { get { return _updated; } set { _updated = value; OnPropertyChanged(nameof(Updated)); } }
+        public DateTime Updated { get => _updated; set => Set(ref _updated, value); }
         private string _tenderType;
-        public string TenderType { get { return _tenderType; } set { _tenderType = value; OnPropertyChanged(nameof(TenderType)); } }
+        public string TenderType { get => _tenderType; set => Set(ref _tenderType, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private int _nAPrintMethod;
-        public int NAPrintMethod { get { return _nAPrintMethod; } set { _nAPrintMethod = value; OnPropertyChanged(nameof(NAPrintMethod)); } }
+        public int NAPrintMethod { get => _nAPrintMethod; set => Set(ref _nAPrintMethod, value); }
     }
 
     public partial class UtilityCustomerLocEntity : BaseEntity
     {
         private string _salesmanCode;
-        public string SalesmanCode { get { return _salesmanCode; } set { _salesmanCode = value; OnPropertyChanged(nameof(SalesmanCode)); } }
+        public string SalesmanCode { get => _salesmanCode; set => Set(ref _salesmanCode, value); }
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
     }
 
     public partial class UtilityInvCatEntity : BaseEntity
     {
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
     }
 
     public partial class UtilityInvEntity : BaseEntity
     {
         private string _acctSet;
-        public string AcctSet { get { return _acctSet; } set { _acctSet = value; OnPropertyChanged(nameof(AcctSet)); } }
+        public string AcctSet { get => _acctSet; set => Set(ref _acctSet, value); }
         private string _buyUnit;
-        public string BuyUnit { get { return _buyUnit; } set { _buyUnit = value; OnPropertyChanged(nameof(BuyUnit)); } }
+        public string BuyUnit { get => _buyUnit; set => Set(ref _buyUnit, value); }
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _stockUnit;
-        public string StockUnit { get { return _stockUnit; } set { _stockUnit = value; OnPropertyChanged(nameof(StockUnit)); } }
+        public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private string _barCode;
-        public string BarCode { get { return _barCode; } set { _barCode = value; OnPropertyChanged(nameof(BarCode)); } }
+        public string BarCode { get => _barCode; set => Set(ref _barCode, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
 
     public partial class UtilityInvLocEntity : BaseEntity
     {
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
     }
 
     public partial class UtilityPervHistoryHeaderEntity : BaseEntity
     {
         private DateTime _documentDate;
-        public DateTime DocumentDate { get { return _documentDate; } set { _documentDate = value; OnPropertyChanged(nameof(DocumentDate)); } }
+        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
         private string _orderNumber;
-        public string OrderNumber { get { return _orderNumber; } set { _orderNumber = value; OnPropertyChanged(nameof(OrderNumber)); } }
+        public string OrderNumber { get => _orderNumber; set => Set(ref _orderNumber, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _message01;
-        public string Message01 { get { return _message01; } set { _message01 = value; OnPropertyChanged(nameof(Message01)); } }
+        public string Message01 { get => _message01; set => Set(ref _message01, value); }
         private string _message02;
-        public string Message02 { get { return _message02; } set { _message02 = value; OnPropertyChanged(nameof(Message02)); } }
+        public string Message02 { get => _message02; set => Set(ref _message02, value); }
         private string _message03;
-        public string Message03 { get { return _message03; } set { _message03 = value; OnPropertyChanged(nameof(Message03)); } }
+        public string Message03 { get => _message03; set => Set(ref _message03, value); }
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private string _documentType;
-        public string DocumentType { get { return _documentType; } set { _documentType = value; OnPropertyChanged(nameof(DocumentType)); } }
+        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private string _terms;
-        public string Terms { get { return _terms; } set { _terms = value; OnPropertyChanged(nameof(Terms)); } }
+        public string Terms { get => _terms; set => Set(ref _terms, value); }
         private decimal _discountPercent;
-        public decimal DiscountPercent { get { return _discountPercent; } set { _discountPercent = value; OnPropertyChanged(nameof(DiscountPercent)); } }
+        public decimal DiscountPercent { get => _discountPercent; set => Set(ref _discountPercent, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _totalTax;
-        public decimal TotalTax { get { return _totalTax; } set { _totalTax = value; OnPropertyChanged(nameof(TotalTax)); } }
+        public decimal TotalTax { get => _totalTax; set => Set(ref _totalTax, value); }
         private decimal _fCurrTotal;
-        public decimal FCurrTotal { get { return _fCurrTotal; } set { _fCurrTotal = value; OnPropertyChanged(nameof(FCurrTotal)); } }
+        public decimal FCurrTotal { get => _fCurrTotal; set => Set(ref _fCurrTotal, value); }
         private decimal _fCurrTotalTax;
-        public decimal FCurrTotalTax { get { return _fCurrTotalTax; } set { _fCurrTotalTax = value; OnPropertyChanged(nameof(FCurrTotalTax)); } }
+        public decimal FCurrTotalTax { get => _fCurrTotalTax; set => Set(ref _fCurrTotalTax, value); }
         private string _currencyCode;
-        public string CurrencyCode { get { return _currencyCode; } set { _currencyCode = value; OnPropertyChanged(nameof(CurrencyCode)); } }
+        public string CurrencyCode { get => _currencyCode; set => Set(ref _currencyCode, value); }
         private decimal _exchangeRate;
-        public decimal ExchangeRate { get { return _exchangeRate; } set { _exchangeRate = value; OnPropertyChanged(nameof(ExchangeRate)); } }
+        public decimal ExchangeRate { get => _exchangeRate; set => Set(ref _exchangeRate, value); }
         private string _salesmanCode;
-        public string SalesmanCode { get { return _salesmanCode; } set { _salesmanCode = value; OnPropertyChanged(nameof(SalesmanCode)); } }
+        public string SalesmanCode { get => _salesmanCode; set => Set(ref _salesmanCode, value); }
     }
 
     public partial class UtilityPervHistoryLinesEntity : BaseEntity
     {
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private decimal _unitPrice;
-        public decimal UnitPrice { get { return _unitPrice; } set { _unitPrice = value; OnPropertyChanged(nameof(UnitPrice)); } }
+        public decimal UnitPrice { get => _unitPrice; set => Set(ref _unitPrice, value); }
         private string _unitUsed;
-        public string UnitUsed { get { return _unitUsed; } set { _unitUsed = value; OnPropertyChanged(nameof(UnitUsed)); } }
+        public string UnitUsed { get => _unitUsed; set => Set(ref _unitUsed, value); }
         private string _physical;
-        public string Physical { get { return _physical; } set { _physical = value; OnPropertyChanged(nameof(Physical)); } }
+        public string Physical { get => _physical; set => Set(ref _physical, value); }
         private string _itemCode;
-        public string ItemCode { get { return _itemCode; } set { _itemCode = value; OnPropertyChanged(nameof(ItemCode)); } }
+        public string ItemCode { get => _itemCode; set => Set(ref _itemCode, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _multiStore;
-        public string MultiStore { get { return _multiStore; } set { _multiStore = value; OnPropertyChanged(nameof(MultiStore)); } }
+        public string MultiStore { get => _multiStore; set => Set(ref _multiStore, value); }
         private decimal _costPrice;
-        public decimal CostPrice { get { return _costPrice; } set { _costPrice = value; OnPropertyChanged(nameof(CostPrice)); } }
+        public decimal CostPrice { get => _costPrice; set => Set(ref _costPrice, value); }
         private decimal _fCurrUnitPrice;
-        public decimal FCurrUnitPrice { get { return _fCurrUnitPrice; } set { _fCurrUnitPrice = value; OnPropertyChanged(nameof(FCurrUnitPrice)); } }
+        public decimal FCurrUnitPrice { get => _fCurrUnitPrice; set => Set(ref _fCurrUnitPrice, value); }
         private decimal _fCurrInclPrice;
-        public decimal FCurrInclPrice { get { return _fCurrInclPrice; } set { _fCurrInclPrice = value; OnPropertyChanged(nameof(FCurrInclPrice)); } }
+        public decimal FCurrInclPrice { get => _fCurrInclPrice; set => Set(ref _fCurrInclPrice, value); }
         private decimal _fCDiscountAmount;
-        public decimal FCDiscountAmount { get { return _fCDiscountAmount; } set { _fCDiscountAmount = value; OnPropertyChanged(nameof(FCDiscountAmount)); } }
+        public decimal FCDiscountAmount { get => _fCDiscountAmount; set => Set(ref _fCDiscountAmount, value); }
         private decimal _fCurrTaxAmount;
-        public decimal FCurrTaxAmount { get { return _fCurrTaxAmount; } set { _fCurrTaxAmount = value; OnPropertyChanged(nameof(FCurrTaxAmount)); } }
+        public decimal FCurrTaxAmount { get => _fCurrTaxAmount; set => Set(ref _fCurrTaxAmount, value); }
         private string _taxType;
-        public string TaxType { get { return _taxType; } set { _taxType = value; OnPropertyChanged(nameof(TaxType)); } }
+        public string TaxType { get => _taxType; set => Set(ref _taxType, value); }
         private decimal _inclusivePrice;
-        public decimal InclusivePrice { get { return _inclusivePrice; } set { _inclusivePrice = value; OnPropertyChanged(nameof(InclusivePrice)); } }
+        public decimal InclusivePrice { get => _inclusivePrice; set => Set(ref _inclusivePrice, value); }
         private decimal _taxAmt;
-        public decimal TaxAmt { get { return _taxAmt; } set { _taxAmt = value; OnPropertyChanged(nameof(TaxAmt)); } }
+        public decimal TaxAmt { get => _taxAmt; set => Set(ref _taxAmt, value); }
         private decimal _discountAmount;
-        public decimal DiscountAmount { get { return _discountAmount; } set { _discountAmount = value; OnPropertyChanged(nameof(DiscountAmount)); } }
+        public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private decimal _discountPercentage;
-        public decimal DiscountPercentage { get { return _discountPercentage; } set { _discountPercentage = value; OnPropertyChanged(nameof(DiscountPercentage)); } }
+        public decimal DiscountPercentage { get => _discountPercentage; set => Set(ref _discountPercentage, value); }
         private string _documentType;
-        public string DocumentType { get { return _documentType; } set { _documentType = value; OnPropertyChanged(nameof(DocumentType)); } }
+        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private string _costCode;
-        public string CostCode { get { return _costCode; } set { _costCode = value; OnPropertyChanged(nameof(CostCode)); } }
+        public string CostCode { get => _costCode; set => Set(ref _costCode, value); }
     }
 
     public partial class UtilityPervInventoryEntity : BaseEntity
     {
         private string _category;
-        public string Category { get { return _category; } set { _category = value; OnPropertyChanged(nameof(Category)); } }
+        public string Category { get => _category; set => Set(ref _category, value); }
         private string _physical;
-        public string Physical { get { return _physical; } set { _physical = value; OnPropertyChanged(nameof(Physical)); } }
+        public string Physical { get => _physical; set => Set(ref _physical, value); }
     }
 
     public partial class UtilityPervInventoryGroupEntity : BaseEntity
     {
         private string _salesAcc;
-        public string SalesAcc { get { return _salesAcc; } set { _salesAcc = value; OnPropertyChanged(nameof(SalesAcc)); } }
+        public string SalesAcc { get => _salesAcc; set => Set(ref _salesAcc, value); }
         private string _purchAcc;
-        public string PurchAcc { get { return _purchAcc; } set { _purchAcc = value; OnPropertyChanged(nameof(PurchAcc)); } }
+        public string PurchAcc { get => _purchAcc; set => Set(ref _purchAcc, value); }
         private decimal _variance;
-        public decimal Variance { get { return _variance; } set { _variance = value; OnPropertyChanged(nameof(Variance)); } }
+        public decimal Variance { get => _variance; set => Set(ref _variance, value); }
         private string _invGroup;
-        public string InvGroup { get { return _invGroup; } set { _invGroup = value; OnPropertyChanged(nameof(InvGroup)); } }
+        public string InvGroup { get => _invGroup; set => Set(ref _invGroup, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 
     public partial class UtilityPervLedgerParameterEntity : BaseEntity
     {
         private DateTime? _perStartThis01;
-        public DateTime? PerStartThis01 { get { return _perStartThis01; } set { _perStartThis01 = value; OnPropertyChanged(nameof(PerStartThis01)); } }
+        public DateTime? PerStartThis01 { get => _perStartThis01; set => Set(ref _perStartThis01, value); }
         private DateTime? _perEndThis12;
-        public DateTime? PerEndThis12 { get { return _perEndThis12; } set { _perEndThis12 = value; OnPropertyChanged(nameof(PerEndThis12)); } }
+        public DateTime? PerEndThis12 { get => _perEndThis12; set => Set(ref _perEndThis12, value); }
         private DateTime? _perStartLast01;
-        public DateTime? PerStartLast01 { get { return _perStartLast01; } set { _perStartLast01 = value; OnPropertyChanged(nameof(PerStartLast01)); } }
+        public DateTime? PerStartLast01 { get => _perStartLast01; set => Set(ref _perStartLast01, value); }
         private DateTime? _perEndLast12;
-        public DateTime? PerEndLast12 { get { return _perEndLast12; } set { _perEndLast12 = value; OnPropertyChanged(nameof(PerEndLast12)); } }
+        public DateTime? PerEndLast12 { get => _perEndLast12; set => Set(ref _perEndLast12, value); }
         private string _salesAcc;
-        public string SalesAcc { get { return _salesAcc; } set { _salesAcc = value; OnPropertyChanged(nameof(SalesAcc)); } }
+        public string SalesAcc { get => _salesAcc; set => Set(ref _salesAcc, value); }
         private string _purchAcc;
-        public string PurchAcc { get { return _purchAcc; } set { _purchAcc = value; OnPropertyChanged(nameof(PurchAcc)); } }
+        public string PurchAcc { get => _purchAcc; set => Set(ref _purchAcc, value); }
     }
 
     public partial class UtilityPervTaxDescriptionEntity : BaseEntity
     {
         private string _desc01;
-        public string Desc01 { get { return _desc01; } set { _desc01 = value; OnPropertyChanged(nameof(Desc01)); } }
+        public string Desc01 { get => _desc01; set => Set(ref _desc01, value); }
         private string _desc02;
-        public string Desc02 { get { return _desc02; } set { _desc02 = value; OnPropertyChanged(nameof(Desc02)); } }
+        public string Desc02 { get => _desc02; set => Set(ref _desc02, value); }
         private string _desc03;
-        public string Desc03 { get { return _desc03; } set { _desc03 = value; OnPropertyChanged(nameof(Desc03)); } }
+        public string Desc03 { get => _desc03; set => Set(ref _desc03, value); }
         private string _desc04;
-        public string Desc04 { get { return _desc04; } set { _desc04 = value; OnPropertyChanged(nameof(Desc04)); } }
+        public string Desc04 { get => _desc04; set => Set(ref _desc04, value); }
         private string _desc05;
-        public string Desc05 { get { return _desc05; } set { _desc05 = value; OnPropertyChanged(nameof(Desc05)); } }
+        public string Desc05 { get => _desc05; set => Set(ref _desc05, value); }
         private string _desc06;
-        public string Desc06 { get { return _desc06; } set { _desc06 = value; OnPropertyChanged(nameof(Desc06)); } }
+        public string Desc06 { get => _desc06; set => Set(ref _desc06, value); }
         private string _desc07;
-        public string Desc07 { get { return _desc07; } set { _desc07 = value; OnPropertyChanged(nameof(Desc07)); } }
+        public string Desc07 { get => _desc07; set => Set(ref _desc07, value); }
         private string _desc08;
-        public string Desc08 { get { return _desc08; } set { _desc08 = value; OnPropertyChanged(nameof(Desc08)); } }
+        public string Desc08 { get => _desc08; set => Set(ref _desc08, value); }
         private string _desc09;
-        public string Desc09 { get { return _desc09; } set { _desc09 = value; OnPropertyChanged(nameof(Desc09)); } }
+        public string Desc09 { get => _desc09; set => Set(ref _desc09, value); }
         private string _desc10;
-        public string Desc10 { get { return _desc10; } set { _desc10 = value; OnPropertyChanged(nameof(Desc10)); } }
+        public string Desc10 { get => _desc10; set => Set(ref _desc10, value); }
     }
 
     public partial class UtilityPervTaxParameterEntity : BaseEntity
     {
         private decimal _taxPercent01;
-        public decimal TaxPercent01 { get { return _taxPercent01; } set { _taxPercent01 = value; OnPropertyChanged(nameof(TaxPercent01)); } }
+        public decimal TaxPercent01 { get => _taxPercent01; set => Set(ref _taxPercent01, value); }
         private decimal _taxPercent02;
-        public decimal TaxPercent02 { get { return _taxPercent02; } set { _taxPercent02 = value; OnPropertyChanged(nameof(TaxPercent02)); } }
+        public decimal TaxPercent02 { get => _taxPercent02; set => Set(ref _taxPercent02, value); }
         private decimal _taxPercent03;
-        public decimal TaxPercent03 { get { return _taxPercent03; } set { _taxPercent03 = value; OnPropertyChanged(nameof(TaxPercent03)); } }
+        public decimal TaxPercent03 { get => _taxPercent03; set => Set(ref _taxPercent03, value); }
         private decimal _taxPercent04;
-        public decimal TaxPercent04 { get { return _taxPercent04; } set { _taxPercent04 = value; OnPropertyChanged(nameof(TaxPercent04)); } }
+        public decimal TaxPercent04 { get => _taxPercent04; set => Set(ref _taxPercent04, value); }
         private decimal _taxPercent05;
-        public decimal TaxPercent05 { get { return _taxPercent05; } set { _taxPercent05 = value; OnPropertyChanged(nameof(TaxPercent05)); } }
+        public decimal TaxPercent05 { get => _taxPercent05; set => Set(ref _taxPercent05, value); }
         private decimal _taxPercent06;
-        public decimal TaxPercent06 { get { return _taxPercent06; } set { _taxPercent06 = value; OnPropertyChanged(nameof(TaxPercent06)); } }
+        public decimal TaxPercent06 { get => _taxPercent06; set => Set(ref _taxPercent06, value); }
         private decimal _taxPercent07;
-        public decimal TaxPercent07 { get { return _taxPercent07; } set { _taxPercent07 = value; OnPropertyChanged(nameof(TaxPercent07)); } }
+        public decimal TaxPercent07 { get => _taxPercent07; set => Set(ref _taxPercent07, value); }
         private decimal _taxPercent08;
-        public decimal TaxPercent08 { get { return _taxPercent08; } set { _taxPercent08 = value; OnPropertyChanged(nameof(TaxPercent08)); } }
+        public decimal TaxPercent08 { get => _taxPercent08; set => Set(ref _taxPercent08, value); }
         private decimal _taxPercent09;
-        public decimal TaxPercent09 { get { return _taxPercent09; } set { _taxPercent09 = value; OnPropertyChanged(nameof(TaxPercent09)); } }
+        public decimal TaxPercent09 { get => _taxPercent09; set => Set(ref _taxPercent09, value); }
         private decimal _taxPercent10;
-        public decimal TaxPercent10 { get { return _taxPercent10; } set { _taxPercent10 = value; OnPropertyChanged(nameof(TaxPercent10)); } }
+        public decimal TaxPercent10 { get => _taxPercent10; set => Set(ref _taxPercent10, value); }
         private string _taxControlAcc;
-        public string TaxControlAcc { get { return _taxControlAcc; } set { _taxControlAcc = value; OnPropertyChanged(nameof(TaxControlAcc)); } }
+        public string TaxControlAcc { get => _taxControlAcc; set => Set(ref _taxControlAcc, value); }
         private string _defaultExclusive;
-        public string DefaultExclusive { get { return _defaultExclusive; } set { _defaultExclusive = value; OnPropertyChanged(nameof(DefaultExclusive)); } }
+        public string DefaultExclusive { get => _defaultExclusive; set => Set(ref _defaultExclusive, value); }
     }
 
     public partial class UtilitySalesPersonEntity : BaseEntity
     {
         private string _salesName;
-        public string SalesName { get { return _salesName; } set { _salesName = value; OnPropertyChanged(nameof(SalesName)); } }
+        public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
     }
 
     public partial class UtilityTermsEntity : BaseEntity
     {
         private string _pPTerm;
-        public string PPTerm { get { return _pPTerm; } set { _pPTerm = value; OnPropertyChanged(nameof(PPTerm)); } }
+        public string PPTerm { get => _pPTerm; set => Set(ref _pPTerm, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
     }
 
     public partial class UtilityVendorCatEntity : BaseEntity
     {
         private string _vendCategory;
-        public string VendCategory { get { return _vendCategory; } set { _vendCategory = value; OnPropertyChanged(nameof(VendCategory)); } }
+        public string VendCategory { get => _vendCategory; set => Set(ref _vendCategory, value); }
         private string _desc;
-        public string Desc { get { return _desc; } set { _desc = value; OnPropertyChanged(nameof(Desc)); } }
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
     }
 
     public partial class UtilityVendorEntity : BaseEntity
     {
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private string _vendCategory;
-        public string VendCategory { get { return _vendCategory; } set { _vendCategory = value; OnPropertyChanged(nameof(VendCategory)); } }
+        public string VendCategory { get => _vendCategory; set => Set(ref _vendCategory, value); }
         private string _cellPhone;
-        public string CellPhone { get { return _cellPhone; } set { _cellPhone = value; OnPropertyChanged(nameof(CellPhone)); } }
+        public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
         private DateTime _since;
-        public DateTime Since { get { return _since; } set { _since = value; OnPropertyChanged(nameof(Since)); } }
+        public DateTime Since { get => _since; set => Set(ref _since, value); }
         private DateTime _updated;
-        public DateTime Updated { get { return _updated; } set { _updated = value; OnPropertyChanged(nameof(Updated)); } }
+        public DateTime Updated { get => _updated; set => Set(ref _updated, value); }
         private string _tenderType;
-        public string TenderType { get { return _tenderType; } set { _tenderType = value; OnPropertyChanged(nameof(TenderType)); } }
+        public string TenderType { get => _tenderType; set => Set(ref _tenderType, value); }
     }
 
     public partial class ValueBasedEntity : BaseEntity
     {
         private string _valueBased;
-        public string ValueBased { get { return _valueBased; } set { _valueBased = value; OnPropertyChanged(nameof(ValueBased)); } }
+        public string ValueBased { get => _valueBased; set => Set(ref _valueBased, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
     }
 
     public partial class ValueBasedPricingDTEntity : BaseEntity
     {
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
     }
 
     public partial class VendTransDTEntity : BaseEntity
     {
         private decimal _amountF;
-        public decimal AmountF { get { return _amountF; } set { _amountF = value; OnPropertyChanged(nameof(AmountF)); } }
+        public decimal AmountF { get => _amountF; set => Set(ref _amountF, value); }
         private decimal _amtOwingAtTimeF;
-        public decimal AmtOwingAtTimeF { get { return _amtOwingAtTimeF; } set { _amtOwingAtTimeF = value; OnPropertyChanged(nameof(AmtOwingAtTimeF)); } }
+        public decimal AmtOwingAtTimeF { get => _amtOwingAtTimeF; set => Set(ref _amtOwingAtTimeF, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int _vendTrID;
-        public int VendTrID { get { return _vendTrID; } set { _vendTrID = value; OnPropertyChanged(nameof(VendTrID)); } }
+        public int VendTrID { get => _vendTrID; set => Set(ref _vendTrID, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _amtOwingAtTime;
-        public decimal AmtOwingAtTime { get { return _amtOwingAtTime; } set { _amtOwingAtTime = value; OnPropertyChanged(nameof(AmtOwingAtTime)); } }
+        public decimal AmtOwingAtTime { get => _amtOwingAtTime; set => Set(ref _amtOwingAtTime, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private bool _reversed;
-        public bool Reversed { get { return _reversed; } set { _reversed = value; OnPropertyChanged(nameof(Reversed)); } }
+        public bool Reversed { get => _reversed; set => Set(ref _reversed, value); }
     }
 
     public partial class VendTransEntity : BaseEntity
     {
         private decimal _invAmount;
-        public decimal InvAmount { get { return _invAmount; } set { _invAmount = value; OnPropertyChanged(nameof(InvAmount)); } }
+        public decimal InvAmount { get => _invAmount; set => Set(ref _invAmount, value); }
         private decimal _invAmountF;
-        public decimal InvAmountF { get { return _invAmountF; } set { _invAmountF = value; OnPropertyChanged(nameof(InvAmountF)); } }
+        public decimal InvAmountF { get => _invAmountF; set => Set(ref _invAmountF, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _exchange;
-        public decimal Exchange { get { return _exchange; } set { _exchange = value; OnPropertyChanged(nameof(Exchange)); } }
+        public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private int _vendTrID;
-        public int VendTrID { get { return _vendTrID; } set { _vendTrID = value; OnPropertyChanged(nameof(VendTrID)); } }
+        public int VendTrID { get => _vendTrID; set => Set(ref _vendTrID, value); }
         private string _vendName;
-        public string VendName { get { return _vendName; } set { _vendName = value; OnPropertyChanged(nameof(VendName)); } }
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _discExpires;
-        public DateTime DiscExpires { get { return _discExpires; } set { _discExpires = value; OnPropertyChanged(nameof(DiscExpires)); } }
+        public DateTime DiscExpires { get => _discExpires; set => Set(ref _discExpires, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _invPDocID;
-        public string InvPDocID { get { return _invPDocID; } set { _invPDocID = value; OnPropertyChanged(nameof(InvPDocID)); } }
+        public string InvPDocID { get => _invPDocID; set => Set(ref _invPDocID, value); }
         private string _invDepNumber;
-        public string InvDepNumber { get { return _invDepNumber; } set { _invDepNumber = value; OnPropertyChanged(nameof(InvDepNumber)); } }
+        public string InvDepNumber { get => _invDepNumber; set => Set(ref _invDepNumber, value); }
         private string _poNumber;
-        public string PoNumber { get { return _poNumber; } set { _poNumber = value; OnPropertyChanged(nameof(PoNumber)); } }
+        public string PoNumber { get => _poNumber; set => Set(ref _poNumber, value); }
         private int _transType;
-        public int TransType { get { return _transType; } set { _transType = value; OnPropertyChanged(nameof(TransType)); } }
+        public int TransType { get => _transType; set => Set(ref _transType, value); }
         private bool _docReRated;
-        public bool DocReRated { get { return _docReRated; } set { _docReRated = value; OnPropertyChanged(nameof(DocReRated)); } }
+        public bool DocReRated { get => _docReRated; set => Set(ref _docReRated, value); }
         private decimal _reRateCumltveValue;
-        public decimal ReRateCumltveValue { get { return _reRateCumltveValue; } set { _reRateCumltveValue = value; OnPropertyChanged(nameof(ReRateCumltveValue)); } }
+        public decimal ReRateCumltveValue { get => _reRateCumltveValue; set => Set(ref _reRateCumltveValue, value); }
         private bool _settled;
-        public bool Settled { get { return _settled; } set { _settled = value; OnPropertyChanged(nameof(Settled)); } }
+        public bool Settled { get => _settled; set => Set(ref _settled, value); }
         private decimal _discAvail;
-        public decimal DiscAvail { get { return _discAvail; } set { _discAvail = value; OnPropertyChanged(nameof(DiscAvail)); } }
+        public decimal DiscAvail { get => _discAvail; set => Set(ref _discAvail, value); }
         private decimal _discAvailF;
-        public decimal DiscAvailF { get { return _discAvailF; } set { _discAvailF = value; OnPropertyChanged(nameof(DiscAvailF)); } }
+        public decimal DiscAvailF { get => _discAvailF; set => Set(ref _discAvailF, value); }
     }
 
     public partial class VendorAdvSearchPickerCustomEntity : BaseEntity
     {
         private string _vendorName;
-        public string VendorName { get { return _vendorName; } set { _vendorName = value; OnPropertyChanged(nameof(VendorName)); } }
+        public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _field7;
-        public string Field7 { get { return _field7; } set { _field7 = value; OnPropertyChanged(nameof(Field7)); } }
+        public string Field7 { get => _field7; set => Set(ref _field7, value); }
         private string _field8;
-        public string Field8 { get { return _field8; } set { _field8 = value; OnPropertyChanged(nameof(Field8)); } }
+        public string Field8 { get => _field8; set => Set(ref _field8, value); }
         private string _field9;
-        public string Field9 { get { return _field9; } set { _field9 = value; OnPropertyChanged(nameof(Field9)); } }
+        public string Field9 { get => _field9; set => Set(ref _field9, value); }
         private string _field10;
-        public string Field10 { get { return _field10; } set { _field10 = value; OnPropertyChanged(nameof(Field10)); } }
+        public string Field10 { get => _field10; set => Set(ref _field10, value); }
         private string _field11;
-        public string Field11 { get { return _field11; } set { _field11 = value; OnPropertyChanged(nameof(Field11)); } }
+        public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
-        public string Field12 { get { return _field12; } set { _field12 = value; OnPropertyChanged(nameof(Field12)); } }
+        public string Field12 { get => _field12; set => Set(ref _field12, value); }
     }
 
     public partial class VendorContactsEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
     }
 
     public partial class VendorCustomEntity : BaseEntity
     {
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _vendorName;
-        public string VendorName { get { return _vendorName; } set { _vendorName = value; OnPropertyChanged(nameof(VendorName)); } }
+        public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
         private string _vendorDescription;
-        public string VendorDescription { get { return _vendorDescription; } set { _vendorDescription = value; OnPropertyChanged(nameof(VendorDescription)); } }
+        public string VendorDescription { get => _vendorDescription; set => Set(ref _vendorDescription, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _phone;
-        public string Phone { get { return _phone; } set { _phone = value; OnPropertyChanged(nameof(Phone)); } }
+        public string Phone { get => _phone; set => Set(ref _phone, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
         private string _balanceDue;
-        public string BalanceDue { get { return _balanceDue; } set { _balanceDue = value; OnPropertyChanged(nameof(BalanceDue)); } }
+        public string BalanceDue { get => _balanceDue; set => Set(ref _balanceDue, value); }
     }
 
     public partial class VendorEntity : BaseEntity
     {
         private string _vendorName;
-        public string VendorName { get { return _vendorName; } set { _vendorName = value; OnPropertyChanged(nameof(VendorName)); } }
+        public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
         private string _aPAccount;
-        public string APAccount { get { return _aPAccount; } set { _aPAccount = value; OnPropertyChanged(nameof(APAccount)); } }
+        public string APAccount { get => _aPAccount; set => Set(ref _aPAccount, value); }
         private string _prepayAccount;
-        public string PrepayAccount { get { return _prepayAccount; } set { _prepayAccount = value; OnPropertyChanged(nameof(PrepayAccount)); } }
+        public string PrepayAccount { get => _prepayAccount; set => Set(ref _prepayAccount, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _vendDesc;
-        public string VendDesc { get { return _vendDesc; } set { _vendDesc = value; OnPropertyChanged(nameof(VendDesc)); } }
+        public string VendDesc { get => _vendDesc; set => Set(ref _vendDesc, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _vendorCategory;
-        public string VendorCategory { get { return _vendorCategory; } set { _vendorCategory = value; OnPropertyChanged(nameof(VendorCategory)); } }
+        public string VendorCategory { get => _vendorCategory; set => Set(ref _vendorCategory, value); }
         private decimal _aPAccountBalance;
-        public decimal APAccountBalance { get { return _aPAccountBalance; } set { _aPAccountBalance = value; OnPropertyChanged(nameof(APAccountBalance)); } }
+        public decimal APAccountBalance { get => _aPAccountBalance; set => Set(ref _aPAccountBalance, value); }
         private decimal _prepayAccountBalance;
-        public decimal PrepayAccountBalance { get { return _prepayAccountBalance; } set { _prepayAccountBalance = value; OnPropertyChanged(nameof(PrepayAccountBalance)); } }
+        public decimal PrepayAccountBalance { get => _prepayAccountBalance; set => Set(ref _prepayAccountBalance, value); }
         private bool _isPreferred;
-        public bool IsPreferred { get { return _isPreferred; } set { _isPreferred = value; OnPropertyChanged(nameof(IsPreferred)); } }
+        public bool IsPreferred { get => _isPreferred; set => Set(ref _isPreferred, value); }
         private bool _isVendorSelected;
-        public bool IsVendorSelected { get { return _isVendorSelected; } set { _isVendorSelected = value; OnPropertyChanged(nameof(IsVendorSelected)); } }
+        public bool IsVendorSelected { get => _isVendorSelected; set => Set(ref _isVendorSelected, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _conditionalYTDPurch;
-        public string ConditionalYTDPurch { get { return _conditionalYTDPurch; } set { _conditionalYTDPurch = value; OnPropertyChanged(nameof(ConditionalYTDPurch)); } }
+        public string ConditionalYTDPurch { get => _conditionalYTDPurch; set => Set(ref _conditionalYTDPurch, value); }
         private bool _home;
-        public bool Home { get { return _home; } set { _home = value; OnPropertyChanged(nameof(Home)); } }
+        public bool Home { get => _home; set => Set(ref _home, value); }
         private string _term;
-        public string Term { get { return _term; } set { _term = value; OnPropertyChanged(nameof(Term)); } }
+        public string Term { get => _term; set => Set(ref _term, value); }
         private decimal _yTDPurch;
-        public decimal YTDPurch { get { return _yTDPurch; } set { _yTDPurch = value; OnPropertyChanged(nameof(YTDPurch)); } }
+        public decimal YTDPurch { get => _yTDPurch; set => Set(ref _yTDPurch, value); }
         private decimal _yTDPurchF;
-        public decimal YTDPurchF { get { return _yTDPurchF; } set { _yTDPurchF = value; OnPropertyChanged(nameof(YTDPurchF)); } }
+        public decimal YTDPurchF { get => _yTDPurchF; set => Set(ref _yTDPurchF, value); }
         private DateTime _aPJournalDate;
-        public DateTime APJournalDate { get { return _aPJournalDate; } set { _aPJournalDate = value; OnPropertyChanged(nameof(APJournalDate)); } }
+        public DateTime APJournalDate { get => _aPJournalDate; set => Set(ref _aPJournalDate, value); }
         private DateTime _prepayJournalDate;
-        public DateTime PrepayJournalDate { get { return _prepayJournalDate; } set { _prepayJournalDate = value; OnPropertyChanged(nameof(PrepayJournalDate)); } }
+        public DateTime PrepayJournalDate { get => _prepayJournalDate; set => Set(ref _prepayJournalDate, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private string _currentUser;
-        public string CurrentUser { get { return _currentUser; } set { _currentUser = value; OnPropertyChanged(nameof(CurrentUser)); } }
+        public string CurrentUser { get => _currentUser; set => Set(ref _currentUser, value); }
         private string _vendorDesc;
-        public string VendorDesc { get { return _vendorDesc; } set { _vendorDesc = value; OnPropertyChanged(nameof(VendorDesc)); } }
+        public string VendorDesc { get => _vendorDesc; set => Set(ref _vendorDesc, value); }
     }
 
     public partial class VendorMappingEntity : BaseEntity
     {
         private string _selectedField;
-        public string SelectedField { get { return _selectedField; } set { _selectedField = value; OnPropertyChanged(nameof(SelectedField)); } }
+        public string SelectedField { get => _selectedField; set => Set(ref _selectedField, value); }
         private string _labelText;
-        public string LabelText { get { return _labelText; } set { _labelText = value; OnPropertyChanged(nameof(LabelText)); } }
+        public string LabelText { get => _labelText; set => Set(ref _labelText, value); }
         private string _propertyChangedEventHandler;
-        public string PropertyChangedEventHandler { get { return _propertyChangedEventHandler; } set { _propertyChangedEventHandler = value; OnPropertyChanged(nameof(PropertyChangedEventHandler)); } }
+        public string PropertyChangedEventHandler { get => _propertyChangedEventHandler; set => Set(ref _propertyChangedEventHandler, value); }
         private string _eventPropertyChanged;
-        public string eventPropertyChanged { get { return _eventPropertyChanged; } set { _eventPropertyChanged = value; OnPropertyChanged(nameof(eventPropertyChanged)); } }
+        public string eventPropertyChanged { get => _eventPropertyChanged; set => Set(ref _eventPropertyChanged, value); }
     }
 
     public partial class VendorMasterEntity : BaseEntity
     {
         private decimal _balance;
-        public decimal Balance { get { return _balance; } set { _balance = value; OnPropertyChanged(nameof(Balance)); } }
+        public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private decimal _cBalance;
-        public decimal CBalance { get { return _cBalance; } set { _cBalance = value; OnPropertyChanged(nameof(CBalance)); } }
+        public decimal CBalance { get => _cBalance; set => Set(ref _cBalance, value); }
         private string _supplCode;
-        public string SupplCode { get { return _supplCode; } set { _supplCode = value; OnPropertyChanged(nameof(SupplCode)); } }
+        public string SupplCode { get => _supplCode; set => Set(ref _supplCode, value); }
     }
 
     public partial class ViewModelBase : BaseEntity
     {
         private string _raisePropertyChanged;
-        public string RaisePropertyChanged { get { return _raisePropertyChanged; } set { _raisePropertyChanged = value; OnPropertyChanged(nameof(RaisePropertyChanged)); } }
+        public string RaisePropertyChanged { get => _raisePropertyChanged; set => Set(ref _raisePropertyChanged, value); }
         private string _shippingLocationViewModelObj;
-        public string ShippingLocationViewModelObj { get { return _shippingLocationViewModelObj; } set { _shippingLocationViewModelObj = value; OnPropertyChanged(nameof(ShippingLocationViewModelObj)); } }
+        public string ShippingLocationViewModelObj { get => _shippingLocationViewModelObj; set => Set(ref _shippingLocationViewModelObj, value); }
         private ObservableCollection<CustomersTEntity> _custTargetsEntities;
-        public ObservableCollection<CustomersTEntity> CustTargetsEntities { get { return _custTargetsEntities; } set { _custTargetsEntities = value; OnPropertyChanged(nameof(CustTargetsEntities)); } }
+        public ObservableCollection<CustomersTEntity> CustTargetsEntities { get => _custTargetsEntities; set => Set(ref _custTargetsEntities, value); }
         private string _taxDefPickerViewModelObj;
-        public string TaxDefPickerViewModelObj { get { return _taxDefPickerViewModelObj; } set { _taxDefPickerViewModelObj = value; OnPropertyChanged(nameof(TaxDefPickerViewModelObj)); } }
+        public string TaxDefPickerViewModelObj { get => _taxDefPickerViewModelObj; set => Set(ref _taxDefPickerViewModelObj, value); }
         private string _pickInventoryItem;
-        public string PickInventoryItem { get { return _pickInventoryItem; } set { _pickInventoryItem = value; OnPropertyChanged(nameof(PickInventoryItem)); } }
+        public string PickInventoryItem { get => _pickInventoryItem; set => Set(ref _pickInventoryItem, value); }
         private List<string> _customerChildrens;
-        public List<string> CustomerChildrens { get { return _customerChildrens; } set { _customerChildrens = value; OnPropertyChanged(nameof(CustomerChildrens)); } }
+        public List<string> CustomerChildrens { get => _customerChildrens; set => Set(ref _customerChildrens, value); }
         private string _centerPickerViewModelObj;
-        public string CenterPickerViewModelObj { get { return _centerPickerViewModelObj; } set { _centerPickerViewModelObj = value; OnPropertyChanged(nameof(CenterPickerViewModelObj)); } }
+        public string CenterPickerViewModelObj { get => _centerPickerViewModelObj; set => Set(ref _centerPickerViewModelObj, value); }
         private string _gridAfterEdit;
-        public string GridAfterEdit { get { return _gridAfterEdit; } set { _gridAfterEdit = value; OnPropertyChanged(nameof(GridAfterEdit)); } }
+        public string GridAfterEdit { get => _gridAfterEdit; set => Set(ref _gridAfterEdit, value); }
         private ObservableCollection<TaxCodeEntity> _allTaxCodes;
-        public ObservableCollection<TaxCodeEntity> AllTaxCodes { get { return _allTaxCodes; } set { _allTaxCodes = value; OnPropertyChanged(nameof(AllTaxCodes)); } }
+        public ObservableCollection<TaxCodeEntity> AllTaxCodes { get => _allTaxCodes; set => Set(ref _allTaxCodes, value); }
         private ObservableCollection<DepartmentEntity> _allDepartments;
-        public ObservableCollection<DepartmentEntity> AllDepartments { get { return _allDepartments; } set { _allDepartments = value; OnPropertyChanged(nameof(AllDepartments)); } }
+        public ObservableCollection<DepartmentEntity> AllDepartments { get => _allDepartments; set => Set(ref _allDepartments, value); }
         private ObservableCollection<ValueBasedEntity> _allValueBasedData;
-        public ObservableCollection<ValueBasedEntity> AllValueBasedData { get { return _allValueBasedData; } set { _allValueBasedData = value; OnPropertyChanged(nameof(AllValueBasedData)); } }
+        public ObservableCollection<ValueBasedEntity> AllValueBasedData { get => _allValueBasedData; set => Set(ref _allValueBasedData, value); }
         private ObservableCollection<TenderTypesEntity> _tenderTypes;
-        public ObservableCollection<TenderTypesEntity> TenderTypes { get { return _tenderTypes; } set { _tenderTypes = value; OnPropertyChanged(nameof(TenderTypes)); } }
+        public ObservableCollection<TenderTypesEntity> TenderTypes { get => _tenderTypes; set => Set(ref _tenderTypes, value); }
         private ObservableCollection<CountryEntity> _allCountries;
-        public ObservableCollection<CountryEntity> AllCountries { get { return _allCountries; } set { _allCountries = value; OnPropertyChanged(nameof(AllCountries)); } }
+        public ObservableCollection<CountryEntity> AllCountries { get => _allCountries; set => Set(ref _allCountries, value); }
         private ObservableCollection<FormDocsEntity> _invDocFormCombo;
-        public ObservableCollection<FormDocsEntity> InvDocFormCombo { get { return _invDocFormCombo; } set { _invDocFormCombo = value; OnPropertyChanged(nameof(InvDocFormCombo)); } }
+        public ObservableCollection<FormDocsEntity> InvDocFormCombo { get => _invDocFormCombo; set => Set(ref _invDocFormCombo, value); }
         private ObservableCollection<FormDocsEntity> _ordDocFormCombo;
-        public ObservableCollection<FormDocsEntity> OrdDocFormCombo { get { return _ordDocFormCombo; } set { _ordDocFormCombo = value; OnPropertyChanged(nameof(OrdDocFormCombo)); } }
+        public ObservableCollection<FormDocsEntity> OrdDocFormCombo { get => _ordDocFormCombo; set => Set(ref _ordDocFormCombo, value); }
         private string _linkedCustomerViewModelObj;
-        public string LinkedCustomerViewModelObj { get { return _linkedCustomerViewModelObj; } set { _linkedCustomerViewModelObj = value; OnPropertyChanged(nameof(LinkedCustomerViewModelObj)); } }
+        public string LinkedCustomerViewModelObj { get => _linkedCustomerViewModelObj; set => Set(ref _linkedCustomerViewModelObj, value); }
         private ObservableCollection<UtilitySalesPersonEntity> _allSalesPersons;
-        public ObservableCollection<UtilitySalesPersonEntity> AllSalesPersons { get { return _allSalesPersons; } set { _allSalesPersons = value; OnPropertyChanged(nameof(AllSalesPersons)); } }
+        public ObservableCollection<UtilitySalesPersonEntity> AllSalesPersons { get => _allSalesPersons; set => Set(ref _allSalesPersons, value); }
         private bool _loadingForm;
-        public bool LoadingForm { get { return _loadingForm; } set { _loadingForm = value; OnPropertyChanged(nameof(LoadingForm)); } }
+        public bool LoadingForm { get => _loadingForm; set => Set(ref _loadingForm, value); }
         private string _selectedCountryCombo;
-        public string SelectedCountryCombo { get { return _selectedCountryCombo; } set { _selectedCountryCombo = value; OnPropertyChanged(nameof(SelectedCountryCombo)); } }
+        public string SelectedCountryCombo { get => _selectedCountryCombo; set => Set(ref _selectedCountryCombo, value); }
         private ObservableCollection<TermEntity> _allTerms;
-        public ObservableCollection<TermEntity> AllTerms { get { return _allTerms; } set { _allTerms = value; OnPropertyChanged(nameof(AllTerms)); } }
+        public ObservableCollection<TermEntity> AllTerms { get => _allTerms; set => Set(ref _allTerms, value); }
         private string _deliveryMethodsCombo;
-        public string DeliveryMethodsCombo { get { return _deliveryMethodsCombo; } set { _deliveryMethodsCombo = value; OnPropertyChanged(nameof(DeliveryMethodsCombo)); } }
+        public string DeliveryMethodsCombo { get => _deliveryMethodsCombo; set => Set(ref _deliveryMethodsCombo, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string __customerDB;
-        public string _customerDB { get { return __customerDB; } set { __customerDB = value; OnPropertyChanged(nameof(_customerDB)); } }
+        public string _customerDB { get => __customerDB; set => Set(ref __customerDB, value); }
         private string __commonAccessDB;
-        public string _commonAccessDB { get { return __commonAccessDB; } set { __commonAccessDB = value; OnPropertyChanged(nameof(_commonAccessDB)); } }
+        public string _commonAccessDB { get => __commonAccessDB; set => Set(ref __commonAccessDB, value); }
         private ObservableCollection<TradeDiscountMatrixEntity> _allTradeDiscountMatrix;
-        public ObservableCollection<TradeDiscountMatrixEntity> AllTradeDiscountMatrix { get { return _allTradeDiscountMatrix; } set { _allTradeDiscountMatrix = value; OnPropertyChanged(nameof(AllTradeDiscountMatrix)); } }
+        public ObservableCollection<TradeDiscountMatrixEntity> AllTradeDiscountMatrix { get => _allTradeDiscountMatrix; set => Set(ref _allTradeDiscountMatrix, value); }
         private bool _isEditShippingLocation;
-        public bool IsEditShippingLocation { get { return _isEditShippingLocation; } set { _isEditShippingLocation = value; OnPropertyChanged(nameof(IsEditShippingLocation)); } }
+        public bool IsEditShippingLocation { get => _isEditShippingLocation; set => Set(ref _isEditShippingLocation, value); }
         private string _eventContractServiceApprovalWindow;
-        public string EventContractServiceApprovalWindow { get { return _eventContractServiceApprovalWindow; } set { _eventContractServiceApprovalWindow = value; OnPropertyChanged(nameof(EventContractServiceApprovalWindow)); } }
+        public string EventContractServiceApprovalWindow { get => _eventContractServiceApprovalWindow; set => Set(ref _eventContractServiceApprovalWindow, value); }
         private string _customerAdvanceSearchPickerViewModelObj;
-        public string CustomerAdvanceSearchPickerViewModelObj { get { return _customerAdvanceSearchPickerViewModelObj; } set { _customerAdvanceSearchPickerViewModelObj = value; OnPropertyChanged(nameof(CustomerAdvanceSearchPickerViewModelObj)); } }
+        public string CustomerAdvanceSearchPickerViewModelObj { get => _customerAdvanceSearchPickerViewModelObj; set => Set(ref _customerAdvanceSearchPickerViewModelObj, value); }
         private bool __isGridEntered;
-        public bool _isGridEntered { get { return __isGridEntered; } set { __isGridEntered = value; OnPropertyChanged(nameof(_isGridEntered)); } }
+        public bool _isGridEntered { get => __isGridEntered; set => Set(ref __isGridEntered, value); }
         private string __adjustadjacent;
-        public string _adjustadjacent { get { return __adjustadjacent; } set { __adjustadjacent = value; OnPropertyChanged(nameof(_adjustadjacent)); } }
+        public string _adjustadjacent { get => __adjustadjacent; set => Set(ref __adjustadjacent, value); }
         private ObservableCollection<UtilityCustomerCatEntity> _custCategories;
-        public ObservableCollection<UtilityCustomerCatEntity> CustCategories { get { return _custCategories; } set { _custCategories = value; OnPropertyChanged(nameof(CustCategories)); } }
+        public ObservableCollection<UtilityCustomerCatEntity> CustCategories { get => _custCategories; set => Set(ref _custCategories, value); }
         private ObservableCollection<CurrencyEntity> _allCurrency;
-        public ObservableCollection<CurrencyEntity> AllCurrency { get { return _allCurrency; } set { _allCurrency = value; OnPropertyChanged(nameof(AllCurrency)); } }
+        public ObservableCollection<CurrencyEntity> AllCurrency { get => _allCurrency; set => Set(ref _allCurrency, value); }
         private string _formDocSetsObj;
-        public string FormDocSetsObj { get { return _formDocSetsObj; } set { _formDocSetsObj = value; OnPropertyChanged(nameof(FormDocSetsObj)); } }
+        public string FormDocSetsObj { get => _formDocSetsObj; set => Set(ref _formDocSetsObj, value); }
         private string __browserARDB;
-        public string _browserARDB { get { return __browserARDB; } set { __browserARDB = value; OnPropertyChanged(nameof(_browserARDB)); } }
+        public string _browserARDB { get => __browserARDB; set => Set(ref __browserARDB, value); }
         private string _loadDocument;
-        public string LoadDocument { get { return _loadDocument; } set { _loadDocument = value; OnPropertyChanged(nameof(LoadDocument)); } }
+        public string LoadDocument { get => _loadDocument; set => Set(ref _loadDocument, value); }
         private string _setVATNumber;
-        public string SetVATNumber { get { return _setVATNumber; } set { _setVATNumber = value; OnPropertyChanged(nameof(SetVATNumber)); } }
+        public string SetVATNumber { get => _setVATNumber; set => Set(ref _setVATNumber, value); }
         private bool __isManualReduxEdit;
-        public bool _isManualReduxEdit { get { return __isManualReduxEdit; } set { __isManualReduxEdit = value; OnPropertyChanged(nameof(_isManualReduxEdit)); } }
+        public bool _isManualReduxEdit { get => __isManualReduxEdit; set => Set(ref __isManualReduxEdit, value); }
         private bool _used;
-        public bool Used { get { return _used; } set { _used = value; OnPropertyChanged(nameof(Used)); } }
+        public bool Used { get => _used; set => Set(ref _used, value); }
         private ObservableCollection<CustomerEntity> _customerGridData;
-        public ObservableCollection<CustomerEntity> CustomerGridData { get { return _customerGridData; } set { _customerGridData = value; OnPropertyChanged(nameof(CustomerGridData)); } }
+        public ObservableCollection<CustomerEntity> CustomerGridData { get => _customerGridData; set => Set(ref _customerGridData, value); }
         private bool _isDeleteRowEnabled;
-        public bool IsDeleteRowEnabled { get { return _isDeleteRowEnabled; } set { _isDeleteRowEnabled = value; OnPropertyChanged(nameof(IsDeleteRowEnabled)); } }
+        public bool IsDeleteRowEnabled { get => _isDeleteRowEnabled; set => Set(ref _isDeleteRowEnabled, value); }
         private string _clearForm;
-        public string ClearForm { get { return _clearForm; } set { _clearForm = value; OnPropertyChanged(nameof(ClearForm)); } }
+        public string ClearForm { get => _clearForm; set => Set(ref _clearForm, value); }
         private string _customerContactViewModelObj;
-        public string CustomerContactViewModelObj { get { return _customerContactViewModelObj; } set { _customerContactViewModelObj = value; OnPropertyChanged(nameof(CustomerContactViewModelObj)); } }
+        public string CustomerContactViewModelObj { get => _customerContactViewModelObj; set => Set(ref _customerContactViewModelObj, value); }
         private string _customerOpenFileDialog;
-        public string CustomerOpenFileDialog { get { return _customerOpenFileDialog; } set { _customerOpenFileDialog = value; OnPropertyChanged(nameof(CustomerOpenFileDialog)); } }
+        public string CustomerOpenFileDialog { get => _customerOpenFileDialog; set => Set(ref _customerOpenFileDialog, value); }
         private string _openImageViewer;
-        public string openImageViewer { get { return _openImageViewer; } set { _openImageViewer = value; OnPropertyChanged(nameof(openImageViewer)); } }
+        public string openImageViewer { get => _openImageViewer; set => Set(ref _openImageViewer, value); }
         private string _eventOpenWorkshopInventoryItemPicker;
-        public string EventOpenWorkshopInventoryItemPicker { get { return _eventOpenWorkshopInventoryItemPicker; } set { _eventOpenWorkshopInventoryItemPicker = value; OnPropertyChanged(nameof(EventOpenWorkshopInventoryItemPicker)); } }
+        public string EventOpenWorkshopInventoryItemPicker { get => _eventOpenWorkshopInventoryItemPicker; set => Set(ref _eventOpenWorkshopInventoryItemPicker, value); }
         private bool _isExactMatch;
-        public bool IsExactMatch { get { return _isExactMatch; } set { _isExactMatch = value; OnPropertyChanged(nameof(IsExactMatch)); } }
+        public bool IsExactMatch { get => _isExactMatch; set => Set(ref _isExactMatch, value); }
         private string _changeGridData;
-        public string ChangeGridData { get { return _changeGridData; } set { _changeGridData = value; OnPropertyChanged(nameof(ChangeGridData)); } }
+        public string ChangeGridData { get => _changeGridData; set => Set(ref _changeGridData, value); }
         private string _removeGridRow;
-        public string RemoveGridRow { get { return _removeGridRow; } set { _removeGridRow = value; OnPropertyChanged(nameof(RemoveGridRow)); } }
+        public string RemoveGridRow { get => _removeGridRow; set => Set(ref _removeGridRow, value); }
         private decimal _buyoutCost;
-        public decimal BuyoutCost { get { return _buyoutCost; } set { _buyoutCost = value; OnPropertyChanged(nameof(BuyoutCost)); } }
+        public decimal BuyoutCost { get => _buyoutCost; set => Set(ref _buyoutCost, value); }
         private bool _hasCalledBuyoutForm;
-        public bool hasCalledBuyoutForm { get { return _hasCalledBuyoutForm; } set { _hasCalledBuyoutForm = value; OnPropertyChanged(nameof(hasCalledBuyoutForm)); } }
+        public bool hasCalledBuyoutForm { get => _hasCalledBuyoutForm; set => Set(ref _hasCalledBuyoutForm, value); }
         private bool _isSalesTotals;
-        public bool IsSalesTotals { get { return _isSalesTotals; } set { _isSalesTotals = value; OnPropertyChanged(nameof(IsSalesTotals)); } }
+        public bool IsSalesTotals { get => _isSalesTotals; set => Set(ref _isSalesTotals, value); }
         private bool _isAuditCount;
-        public bool IsAuditCount { get { return _isAuditCount; } set { _isAuditCount = value; OnPropertyChanged(nameof(IsAuditCount)); } }
+        public bool IsAuditCount { get => _isAuditCount; set => Set(ref _isAuditCount, value); }
         private string __companyOptionsDB;
-        public string _companyOptionsDB { get { return __companyOptionsDB; } set { __companyOptionsDB = value; OnPropertyChanged(nameof(_companyOptionsDB)); } }
+        public string _companyOptionsDB { get => __companyOptionsDB; set => Set(ref __companyOptionsDB, value); }
         private string __importPastelConvWizardDB;
-        public string _importPastelConvWizardDB { get { return __importPastelConvWizardDB; } set { __importPastelConvWizardDB = value; OnPropertyChanged(nameof(_importPastelConvWizardDB)); } }
+        public string _importPastelConvWizardDB { get => __importPastelConvWizardDB; set => Set(ref __importPastelConvWizardDB, value); }
         private ObservableCollection<string> _cODTermNames;
-        public ObservableCollection<string> CODTermNames { get { return _cODTermNames; } set { _cODTermNames = value; OnPropertyChanged(nameof(CODTermNames)); } }
+        public ObservableCollection<string> CODTermNames { get => _cODTermNames; set => Set(ref _cODTermNames, value); }
         private ObservableCollection<string> _accountTendorTypes;
-        public ObservableCollection<string> AccountTendorTypes { get { return _accountTendorTypes; } set { _accountTendorTypes = value; OnPropertyChanged(nameof(AccountTendorTypes)); } }
+        public ObservableCollection<string> AccountTendorTypes { get => _accountTendorTypes; set => Set(ref _accountTendorTypes, value); }
         private string __errorMessage;
-        public string _errorMessage { get { return __errorMessage; } set { __errorMessage = value; OnPropertyChanged(nameof(_errorMessage)); } }
+        public string _errorMessage { get => __errorMessage; set => Set(ref __errorMessage, value); }
         private decimal _getInvUnitPrice;
-        public decimal GetInvUnitPrice { get { return _getInvUnitPrice; } set { _getInvUnitPrice = value; OnPropertyChanged(nameof(GetInvUnitPrice)); } }
+        public decimal GetInvUnitPrice { get => _getInvUnitPrice; set => Set(ref _getInvUnitPrice, value); }
         private string _refreshDataAfterInvItemIDChangedOp;
-        public string RefreshDataAfterInvItemIDChangedOp { get { return _refreshDataAfterInvItemIDChangedOp; } set { _refreshDataAfterInvItemIDChangedOp = value; OnPropertyChanged(nameof(RefreshDataAfterInvItemIDChangedOp)); } }
+        public string RefreshDataAfterInvItemIDChangedOp { get => _refreshDataAfterInvItemIDChangedOp; set => Set(ref _refreshDataAfterInvItemIDChangedOp, value); }
         private string _setGCAddSerialDemoListWithRowAsync;
-        public string SetGCAddSerialDemoListWithRowAsync { get { return _setGCAddSerialDemoListWithRowAsync; } set { _setGCAddSerialDemoListWithRowAsync = value; OnPropertyChanged(nameof(SetGCAddSerialDemoListWithRowAsync)); } }
+        public string SetGCAddSerialDemoListWithRowAsync { get => _setGCAddSerialDemoListWithRowAsync; set => Set(ref _setGCAddSerialDemoListWithRowAsync, value); }
         private string _saveProgressBarVisibility;
-        public string SaveProgressBarVisibility { get { return _saveProgressBarVisibility; } set { _saveProgressBarVisibility = value; OnPropertyChanged(nameof(SaveProgressBarVisibility)); } }
+        public string SaveProgressBarVisibility { get => _saveProgressBarVisibility; set => Set(ref _saveProgressBarVisibility, value); }
         private bool _isFormLoading;
-        public bool isFormLoading { get { return _isFormLoading; } set { _isFormLoading = value; OnPropertyChanged(nameof(isFormLoading)); } }
+        public bool isFormLoading { get => _isFormLoading; set => Set(ref _isFormLoading, value); }
         private bool _isAddRowEnabled;
-        public bool IsAddRowEnabled { get { return _isAddRowEnabled; } set { _isAddRowEnabled = value; OnPropertyChanged(nameof(IsAddRowEnabled)); } }
+        public bool IsAddRowEnabled { get => _isAddRowEnabled; set => Set(ref _isAddRowEnabled, value); }
         private bool _isCopySearchRowEnabled;
-        public bool IsCopySearchRowEnabled { get { return _isCopySearchRowEnabled; } set { _isCopySearchRowEnabled = value; OnPropertyChanged(nameof(IsCopySearchRowEnabled)); } }
+        public bool IsCopySearchRowEnabled { get => _isCopySearchRowEnabled; set => Set(ref _isCopySearchRowEnabled, value); }
         private string _blankRowForFieldTypeDetails;
-        public string BlankRowForFieldTypeDetails { get { return _blankRowForFieldTypeDetails; } set { _blankRowForFieldTypeDetails = value; OnPropertyChanged(nameof(BlankRowForFieldTypeDetails)); } }
+        public string BlankRowForFieldTypeDetails { get => _blankRowForFieldTypeDetails; set => Set(ref _blankRowForFieldTypeDetails, value); }
         private string _getService;
-        public string GetService { get { return _getService; } set { _getService = value; OnPropertyChanged(nameof(GetService)); } }
+        public string GetService { get => _getService; set => Set(ref _getService, value); }
         private string _getAllBinItems;
-        public string GetAllBinItems { get { return _getAllBinItems; } set { _getAllBinItems = value; OnPropertyChanged(nameof(GetAllBinItems)); } }
+        public string GetAllBinItems { get => _getAllBinItems; set => Set(ref _getAllBinItems, value); }
         private string _saveCustomerEnquiryDayAndTimeInformation;
-        public string SaveCustomerEnquiryDayAndTimeInformation { get { return _saveCustomerEnquiryDayAndTimeInformation; } set { _saveCustomerEnquiryDayAndTimeInformation = value; OnPropertyChanged(nameof(SaveCustomerEnquiryDayAndTimeInformation)); } }
+        public string SaveCustomerEnquiryDayAndTimeInformation { get => _saveCustomerEnquiryDayAndTimeInformation; set => Set(ref _saveCustomerEnquiryDayAndTimeInformation, value); }
         private string _downloadAndStoreInventoryImage;
-        public string DownloadAndStoreInventoryImage { get { return _downloadAndStoreInventoryImage; } set { _downloadAndStoreInventoryImage = value; OnPropertyChanged(nameof(DownloadAndStoreInventoryImage)); } }
+        public string DownloadAndStoreInventoryImage { get => _downloadAndStoreInventoryImage; set => Set(ref _downloadAndStoreInventoryImage, value); }
         private string _populateResultsToGrid;
-        public string PopulateResultsToGrid { get { return _populateResultsToGrid; } set { _populateResultsToGrid = value; OnPropertyChanged(nameof(PopulateResultsToGrid)); } }
+        public string PopulateResultsToGrid { get => _populateResultsToGrid; set => Set(ref _populateResultsToGrid, value); }
         private string _cellValueChanged;
-        public string CellValueChanged { get { return _cellValueChanged; } set { _cellValueChanged = value; OnPropertyChanged(nameof(CellValueChanged)); } }
+        public string CellValueChanged { get => _cellValueChanged; set => Set(ref _cellValueChanged, value); }
         private bool _allowSerialLotRowChange;
-        public bool AllowSerialLotRowChange { get { return _allowSerialLotRowChange; } set { _allowSerialLotRowChange = value; OnPropertyChanged(nameof(AllowSerialLotRowChange)); } }
+        public bool AllowSerialLotRowChange { get => _allowSerialLotRowChange; set => Set(ref _allowSerialLotRowChange, value); }
         private string _fileRecord;
-        public string FileRecord { get { return _fileRecord; } set { _fileRecord = value; OnPropertyChanged(nameof(FileRecord)); } }
+        public string FileRecord { get => _fileRecord; set => Set(ref _fileRecord, value); }
         private string _loadDAForConversion;
-        public string LoadDAForConversion { get { return _loadDAForConversion; } set { _loadDAForConversion = value; OnPropertyChanged(nameof(LoadDAForConversion)); } }
+        public string LoadDAForConversion { get => _loadDAForConversion; set => Set(ref _loadDAForConversion, value); }
         private string _loadMultipleDAsForConversion;
-        public string LoadMultipleDAsForConversion { get { return _loadMultipleDAsForConversion; } set { _loadMultipleDAsForConversion = value; OnPropertyChanged(nameof(LoadMultipleDAsForConversion)); } }
+        public string LoadMultipleDAsForConversion { get => _loadMultipleDAsForConversion; set => Set(ref _loadMultipleDAsForConversion, value); }
         private bool __isMatrixAuthenticationRequired;
-        public bool _isMatrixAuthenticationRequired { get { return __isMatrixAuthenticationRequired; } set { __isMatrixAuthenticationRequired = value; OnPropertyChanged(nameof(_isMatrixAuthenticationRequired)); } }
+        public bool _isMatrixAuthenticationRequired { get => __isMatrixAuthenticationRequired; set => Set(ref __isMatrixAuthenticationRequired, value); }
         private bool _isAllocateSOitems;
-        public bool IsAllocateSOitems { get { return _isAllocateSOitems; } set { _isAllocateSOitems = value; OnPropertyChanged(nameof(IsAllocateSOitems)); } }
+        public bool IsAllocateSOitems { get => _isAllocateSOitems; set => Set(ref _isAllocateSOitems, value); }
         private bool __isRecordFromDB;
-        public bool _isRecordFromDB { get { return __isRecordFromDB; } set { __isRecordFromDB = value; OnPropertyChanged(nameof(_isRecordFromDB)); } }
+        public bool _isRecordFromDB { get => __isRecordFromDB; set => Set(ref __isRecordFromDB, value); }
         private decimal __isCanEditPrice;
-        public decimal _isCanEditPrice { get { return __isCanEditPrice; } set { __isCanEditPrice = value; OnPropertyChanged(nameof(_isCanEditPrice)); } }
+        public decimal _isCanEditPrice { get => __isCanEditPrice; set => Set(ref __isCanEditPrice, value); }
         private bool __isContractLoaded;
-        public bool _isContractLoaded { get { return __isContractLoaded; } set { __isContractLoaded = value; OnPropertyChanged(nameof(_isContractLoaded)); } }
+        public bool _isContractLoaded { get => __isContractLoaded; set => Set(ref __isContractLoaded, value); }
         private bool _isTaxManualChanged;
-        public bool IsTaxManualChanged { get { return _isTaxManualChanged; } set { _isTaxManualChanged = value; OnPropertyChanged(nameof(IsTaxManualChanged)); } }
+        public bool IsTaxManualChanged { get => _isTaxManualChanged; set => Set(ref _isTaxManualChanged, value); }
         private string __lineDiscountPass;
-        public string _lineDiscountPass { get { return __lineDiscountPass; } set { __lineDiscountPass = value; OnPropertyChanged(nameof(_lineDiscountPass)); } }
+        public string _lineDiscountPass { get => __lineDiscountPass; set => Set(ref __lineDiscountPass, value); }
         private string _fXRateType;
-        public string FXRateType { get { return _fXRateType; } set { _fXRateType = value; OnPropertyChanged(nameof(FXRateType)); } }
+        public string FXRateType { get => _fXRateType; set => Set(ref _fXRateType, value); }
         private bool __lineDiscOveride;
-        public bool _lineDiscOveride { get { return __lineDiscOveride; } set { __lineDiscOveride = value; OnPropertyChanged(nameof(_lineDiscOveride)); } }
+        public bool _lineDiscOveride { get => __lineDiscOveride; set => Set(ref __lineDiscOveride, value); }
         private decimal __manualTax;
-        public decimal _manualTax { get { return __manualTax; } set { __manualTax = value; OnPropertyChanged(nameof(_manualTax)); } }
+        public decimal _manualTax { get => __manualTax; set => Set(ref __manualTax, value); }
         private string _retrieveCustomerLocation;
-        public string RetrieveCustomerLocation { get { return _retrieveCustomerLocation; } set { _retrieveCustomerLocation = value; OnPropertyChanged(nameof(RetrieveCustomerLocation)); } }
+        public string RetrieveCustomerLocation { get => _retrieveCustomerLocation; set => Set(ref _retrieveCustomerLocation, value); }
         private string _loadSOEdcon;
-        public string LoadSOEdcon { get { return _loadSOEdcon; } set { _loadSOEdcon = value; OnPropertyChanged(nameof(LoadSOEdcon)); } }
+        public string LoadSOEdcon { get => _loadSOEdcon; set => Set(ref _loadSOEdcon, value); }
         private string _importSOEdcon;
-        public string ImportSOEdcon { get { return _importSOEdcon; } set { _importSOEdcon = value; OnPropertyChanged(nameof(ImportSOEdcon)); } }
+        public string ImportSOEdcon { get => _importSOEdcon; set => Set(ref _importSOEdcon, value); }
         private bool _isISTermSelected;
-        public bool IsISTermSelected { get { return _isISTermSelected; } set { _isISTermSelected = value; OnPropertyChanged(nameof(IsISTermSelected)); } }
+        public bool IsISTermSelected { get => _isISTermSelected; set => Set(ref _isISTermSelected, value); }
         private string _loadHiddenColumns;
-        public string LoadHiddenColumns { get { return _loadHiddenColumns; } set { _loadHiddenColumns = value; OnPropertyChanged(nameof(LoadHiddenColumns)); } }
+        public string LoadHiddenColumns { get => _loadHiddenColumns; set => Set(ref _loadHiddenColumns, value); }
         private string _reCalcuateTaxObject;
-        public string ReCalcuateTaxObject { get { return _reCalcuateTaxObject; } set { _reCalcuateTaxObject = value; OnPropertyChanged(nameof(ReCalcuateTaxObject)); } }
+        public string ReCalcuateTaxObject { get => _reCalcuateTaxObject; set => Set(ref _reCalcuateTaxObject, value); }
         private string __isChkWithhold;
-        public string _isChkWithhold { get { return __isChkWithhold; } set { __isChkWithhold = value; OnPropertyChanged(nameof(_isChkWithhold)); } }
+        public string _isChkWithhold { get => __isChkWithhold; set => Set(ref __isChkWithhold, value); }
         private string __countryDB;
-        public string _countryDB { get { return __countryDB; } set { __countryDB = value; OnPropertyChanged(nameof(_countryDB)); } }
+        public string _countryDB { get => __countryDB; set => Set(ref __countryDB, value); }
         private string __taxesDB;
-        public string _taxesDB { get { return __taxesDB; } set { __taxesDB = value; OnPropertyChanged(nameof(_taxesDB)); } }
+        public string _taxesDB { get => __taxesDB; set => Set(ref __taxesDB, value); }
         private string __termDB;
-        public string _termDB { get { return __termDB; } set { __termDB = value; OnPropertyChanged(nameof(_termDB)); } }
+        public string _termDB { get => __termDB; set => Set(ref __termDB, value); }
         private string __currencyDB;
-        public string _currencyDB { get { return __currencyDB; } set { __currencyDB = value; OnPropertyChanged(nameof(_currencyDB)); } }
+        public string _currencyDB { get => __currencyDB; set => Set(ref __currencyDB, value); }
         private string __tradeDiscountMatrixDB;
-        public string _tradeDiscountMatrixDB { get { return __tradeDiscountMatrixDB; } set { __tradeDiscountMatrixDB = value; OnPropertyChanged(nameof(_tradeDiscountMatrixDB)); } }
+        public string _tradeDiscountMatrixDB { get => __tradeDiscountMatrixDB; set => Set(ref __tradeDiscountMatrixDB, value); }
         private string __tenderTypesDB;
-        public string _tenderTypesDB { get { return __tenderTypesDB; } set { __tenderTypesDB = value; OnPropertyChanged(nameof(_tenderTypesDB)); } }
+        public string _tenderTypesDB { get => __tenderTypesDB; set => Set(ref __tenderTypesDB, value); }
         private string __customersDelLocImportExportDB;
-        public string _customersDelLocImportExportDB { get { return __customersDelLocImportExportDB; } set { __customersDelLocImportExportDB = value; OnPropertyChanged(nameof(_customersDelLocImportExportDB)); } }
+        public string _customersDelLocImportExportDB { get => __customersDelLocImportExportDB; set => Set(ref __customersDelLocImportExportDB, value); }
         private string __budgetsTargetsDB;
-        public string _budgetsTargetsDB { get { return __budgetsTargetsDB; } set { __budgetsTargetsDB = value; OnPropertyChanged(nameof(_budgetsTargetsDB)); } }
+        public string _budgetsTargetsDB { get => __budgetsTargetsDB; set => Set(ref __budgetsTargetsDB, value); }
         private ObservableCollection<CustomerContactsEntity> _allCustomerContacts;
-        public ObservableCollection<CustomerContactsEntity> AllCustomerContacts { get { return _allCustomerContacts; } set { _allCustomerContacts = value; OnPropertyChanged(nameof(AllCustomerContacts)); } }
+        public ObservableCollection<CustomerContactsEntity> AllCustomerContacts { get => _allCustomerContacts; set => Set(ref _allCustomerContacts, value); }
         private string _loadCustomerEnquiryDayAndTimeInformation;
-        public string LoadCustomerEnquiryDayAndTimeInformation { get { return _loadCustomerEnquiryDayAndTimeInformation; } set { _loadCustomerEnquiryDayAndTimeInformation = value; OnPropertyChanged(nameof(LoadCustomerEnquiryDayAndTimeInformation)); } }
+        public string LoadCustomerEnquiryDayAndTimeInformation { get => _loadCustomerEnquiryDayAndTimeInformation; set => Set(ref _loadCustomerEnquiryDayAndTimeInformation, value); }
     }
 
     public partial class VoucherPickerEntity : BaseEntity
     {
         private string _voucherCode;
-        public string VoucherCode { get { return _voucherCode; } set { _voucherCode = value; OnPropertyChanged(nameof(VoucherCode)); } }
+        public string VoucherCode { get => _voucherCode; set => Set(ref _voucherCode, value); }
         private string _voucherDescription;
-        public string VoucherDescription { get { return _voucherDescription; } set { _voucherDescription = value; OnPropertyChanged(nameof(VoucherDescription)); } }
+        public string VoucherDescription { get => _voucherDescription; set => Set(ref _voucherDescription, value); }
     }
 
     public partial class WHOrdersEntity : BaseEntity
     {
         private int _quantityOnDocument;
-        public int QuantityOnDocument { get { return _quantityOnDocument; } set { _quantityOnDocument = value; OnPropertyChanged(nameof(QuantityOnDocument)); } }
+        public int QuantityOnDocument { get => _quantityOnDocument; set => Set(ref _quantityOnDocument, value); }
         private decimal _tatalQuantity;
-        public decimal TatalQuantity { get { return _tatalQuantity; } set { _tatalQuantity = value; OnPropertyChanged(nameof(TatalQuantity)); } }
+        public decimal TatalQuantity { get => _tatalQuantity; set => Set(ref _tatalQuantity, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _difference;
-        public string Difference { get { return _difference; } set { _difference = value; OnPropertyChanged(nameof(Difference)); } }
+        public string Difference { get => _difference; set => Set(ref _difference, value); }
     }
 
     public partial class WSInvoiceDocEntity : BaseEntity
     {
         private string _technician;
-        public string Technician { get { return _technician; } set { _technician = value; OnPropertyChanged(nameof(Technician)); } }
+        public string Technician { get => _technician; set => Set(ref _technician, value); }
         private string _ownerCode;
-        public string OwnerCode { get { return _ownerCode; } set { _ownerCode = value; OnPropertyChanged(nameof(OwnerCode)); } }
+        public string OwnerCode { get => _ownerCode; set => Set(ref _ownerCode, value); }
     }
 
     public partial class WSJobTemplateListingReportEntity : BaseEntity
     {
         private string _jobTemplateCode;
-        public string JobTemplateCode { get { return _jobTemplateCode; } set { _jobTemplateCode = value; OnPropertyChanged(nameof(JobTemplateCode)); } }
+        public string JobTemplateCode { get => _jobTemplateCode; set => Set(ref _jobTemplateCode, value); }
         private string _jobTemplateDescription;
-        public string JobTemplateDescription { get { return _jobTemplateDescription; } set { _jobTemplateDescription = value; OnPropertyChanged(nameof(JobTemplateDescription)); } }
+        public string JobTemplateDescription { get => _jobTemplateDescription; set => Set(ref _jobTemplateDescription, value); }
         private string _serviceableItemTypeCode;
-        public string ServiceableItemTypeCode { get { return _serviceableItemTypeCode; } set { _serviceableItemTypeCode = value; OnPropertyChanged(nameof(ServiceableItemTypeCode)); } }
+        public string ServiceableItemTypeCode { get => _serviceableItemTypeCode; set => Set(ref _serviceableItemTypeCode, value); }
         private string _serviceableItemTypeDescription;
-        public string ServiceableItemTypeDescription { get { return _serviceableItemTypeDescription; } set { _serviceableItemTypeDescription = value; OnPropertyChanged(nameof(ServiceableItemTypeDescription)); } }
+        public string ServiceableItemTypeDescription { get => _serviceableItemTypeDescription; set => Set(ref _serviceableItemTypeDescription, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private int _itemType;
-        public int ItemType { get { return _itemType; } set { _itemType = value; OnPropertyChanged(nameof(ItemType)); } }
+        public int ItemType { get => _itemType; set => Set(ref _itemType, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
     }
 
     public partial class WSResourceUsageDetailReportTrackingEntity : BaseEntity
     {
         private decimal _expr1;
-        public decimal Expr1 { get { return _expr1; } set { _expr1 = value; OnPropertyChanged(nameof(Expr1)); } }
+        public decimal Expr1 { get => _expr1; set => Set(ref _expr1, value); }
         private decimal _expr2;
-        public decimal Expr2 { get { return _expr2; } set { _expr2 = value; OnPropertyChanged(nameof(Expr2)); } }
+        public decimal Expr2 { get => _expr2; set => Set(ref _expr2, value); }
         private string _custVend;
-        public string CustVend { get { return _custVend; } set { _custVend = value; OnPropertyChanged(nameof(CustVend)); } }
+        public string CustVend { get => _custVend; set => Set(ref _custVend, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private long _jourID;
-        public long JourID { get { return _jourID; } set { _jourID = value; OnPropertyChanged(nameof(JourID)); } }
+        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
         private string _source;
-        public string Source { get { return _source; } set { _source = value; OnPropertyChanged(nameof(Source)); } }
+        public string Source { get => _source; set => Set(ref _source, value); }
         private string _custVendDesc;
-        public string CustVendDesc { get { return _custVendDesc; } set { _custVendDesc = value; OnPropertyChanged(nameof(CustVendDesc)); } }
+        public string CustVendDesc { get => _custVendDesc; set => Set(ref _custVendDesc, value); }
     }
 
     public partial class WSResourceUsageReportEntity : BaseEntity
     {
         private int _qtyOut;
-        public int QtyOut { get { return _qtyOut; } set { _qtyOut = value; OnPropertyChanged(nameof(QtyOut)); } }
+        public int QtyOut { get => _qtyOut; set => Set(ref _qtyOut, value); }
         private int _valueOut;
-        public int ValueOut { get { return _valueOut; } set { _valueOut = value; OnPropertyChanged(nameof(ValueOut)); } }
+        public int ValueOut { get => _valueOut; set => Set(ref _valueOut, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
         private decimal _openQty;
-        public decimal OpenQty { get { return _openQty; } set { _openQty = value; OnPropertyChanged(nameof(OpenQty)); } }
+        public decimal OpenQty { get => _openQty; set => Set(ref _openQty, value); }
         private decimal _openValue;
-        public decimal OpenValue { get { return _openValue; } set { _openValue = value; OnPropertyChanged(nameof(OpenValue)); } }
+        public decimal OpenValue { get => _openValue; set => Set(ref _openValue, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _qtyIn;
-        public string QtyIn { get { return _qtyIn; } set { _qtyIn = value; OnPropertyChanged(nameof(QtyIn)); } }
+        public string QtyIn { get => _qtyIn; set => Set(ref _qtyIn, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _value;
-        public string Value { get { return _value; } set { _value = value; OnPropertyChanged(nameof(Value)); } }
+        public string Value { get => _value; set => Set(ref _value, value); }
         private string _valueIn;
-        public string ValueIn { get { return _valueIn; } set { _valueIn = value; OnPropertyChanged(nameof(ValueIn)); } }
+        public string ValueIn { get => _valueIn; set => Set(ref _valueIn, value); }
         private string _orderByCol;
-        public string OrderByCol { get { return _orderByCol; } set { _orderByCol = value; OnPropertyChanged(nameof(OrderByCol)); } }
+        public string OrderByCol { get => _orderByCol; set => Set(ref _orderByCol, value); }
     }
 
     public partial class WarehouseDetailCustomEntity : BaseEntity
     {
         private decimal _available;
-        public decimal Available { get { return _available; } set { _available = value; OnPropertyChanged(nameof(Available)); } }
+        public decimal Available { get => _available; set => Set(ref _available, value); }
         private string _allocated;
-        public string Allocated { get { return _allocated; } set { _allocated = value; OnPropertyChanged(nameof(Allocated)); } }
+        public string Allocated { get => _allocated; set => Set(ref _allocated, value); }
         private decimal _onHand;
-        public decimal OnHand { get { return _onHand; } set { _onHand = value; OnPropertyChanged(nameof(OnHand)); } }
+        public decimal OnHand { get => _onHand; set => Set(ref _onHand, value); }
         private string _onOrder;
-        public string OnOrder { get { return _onOrder; } set { _onOrder = value; OnPropertyChanged(nameof(OnOrder)); } }
+        public string OnOrder { get => _onOrder; set => Set(ref _onOrder, value); }
     }
 
     public partial class WorkshopHelperEntity : BaseEntity
     {
         private ProcessDocEntity _processDocEntity;
-        public ProcessDocEntity ProcessDocEntity { get { return _processDocEntity; } set { _processDocEntity = value; OnPropertyChanged(nameof(ProcessDocEntity)); } }
+        public ProcessDocEntity ProcessDocEntity { get => _processDocEntity; set => Set(ref _processDocEntity, value); }
         private string _existingJobNumber;
-        public string ExistingJobNumber { get { return _existingJobNumber; } set { _existingJobNumber = value; OnPropertyChanged(nameof(ExistingJobNumber)); } }
+        public string ExistingJobNumber { get => _existingJobNumber; set => Set(ref _existingJobNumber, value); }
         private string _paymentPlanTenderTypeEntities;
-        public string PaymentPlanTenderTypeEntities { get { return _paymentPlanTenderTypeEntities; } set { _paymentPlanTenderTypeEntities = value; OnPropertyChanged(nameof(PaymentPlanTenderTypeEntities)); } }
+        public string PaymentPlanTenderTypeEntities { get => _paymentPlanTenderTypeEntities; set => Set(ref _paymentPlanTenderTypeEntities, value); }
         private ProcessDocDTEntity _processDocDTEntity;
-        public ProcessDocDTEntity ProcessDocDTEntity { get { return _processDocDTEntity; } set { _processDocDTEntity = value; OnPropertyChanged(nameof(ProcessDocDTEntity)); } }
+        public ProcessDocDTEntity ProcessDocDTEntity { get => _processDocDTEntity; set => Set(ref _processDocDTEntity, value); }
         private bool _isWQToPJ;
-        public bool IsWQToPJ { get { return _isWQToPJ; } set { _isWQToPJ = value; OnPropertyChanged(nameof(IsWQToPJ)); } }
+        public bool IsWQToPJ { get => _isWQToPJ; set => Set(ref _isWQToPJ, value); }
         private string _existingQuoteNumber;
-        public string ExistingQuoteNumber { get { return _existingQuoteNumber; } set { _existingQuoteNumber = value; OnPropertyChanged(nameof(ExistingQuoteNumber)); } }
+        public string ExistingQuoteNumber { get => _existingQuoteNumber; set => Set(ref _existingQuoteNumber, value); }
         private bool _isPJBToIJB;
-        public bool IsPJBToIJB { get { return _isPJBToIJB; } set { _isPJBToIJB = value; OnPropertyChanged(nameof(IsPJBToIJB)); } }
+        public bool IsPJBToIJB { get => _isPJBToIJB; set => Set(ref _isPJBToIJB, value); }
         private string _requisitionHelperEntityFromIR;
-        public string RequisitionHelperEntityFromIR { get { return _requisitionHelperEntityFromIR; } set { _requisitionHelperEntityFromIR = value; OnPropertyChanged(nameof(RequisitionHelperEntityFromIR)); } }
+        public string RequisitionHelperEntityFromIR { get => _requisitionHelperEntityFromIR; set => Set(ref _requisitionHelperEntityFromIR, value); }
         private ObservableCollection<InvExtBinEntity> _listInvBinExtRowid;
-        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get { return _listInvBinExtRowid; } set { _listInvBinExtRowid = value; OnPropertyChanged(nameof(ListInvBinExtRowid)); } }
+        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
         private string _selectedStatusType;
-        public string SelectedStatusType { get { return _selectedStatusType; } set { _selectedStatusType = value; OnPropertyChanged(nameof(SelectedStatusType)); } }
+        public string SelectedStatusType { get => _selectedStatusType; set => Set(ref _selectedStatusType, value); }
         private string _tempGuid;
-        public string TempGuid { get { return _tempGuid; } set { _tempGuid = value; OnPropertyChanged(nameof(TempGuid)); } }
+        public string TempGuid { get => _tempGuid; set => Set(ref _tempGuid, value); }
         private bool _isUpdate;
-        public bool IsUpdate { get { return _isUpdate; } set { _isUpdate = value; OnPropertyChanged(nameof(IsUpdate)); } }
+        public bool IsUpdate { get => _isUpdate; set => Set(ref _isUpdate, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private decimal _paymentPlanChangeAmount;
-        public decimal PaymentPlanChangeAmount { get { return _paymentPlanChangeAmount; } set { _paymentPlanChangeAmount = value; OnPropertyChanged(nameof(PaymentPlanChangeAmount)); } }
+        public decimal PaymentPlanChangeAmount { get => _paymentPlanChangeAmount; set => Set(ref _paymentPlanChangeAmount, value); }
         private bool _isISTerm;
-        public bool IsISTerm { get { return _isISTerm; } set { _isISTerm = value; OnPropertyChanged(nameof(IsISTerm)); } }
+        public bool IsISTerm { get => _isISTerm; set => Set(ref _isISTerm, value); }
         private bool _isSplitPmtUsed;
-        public bool IsSplitPmtUsed { get { return _isSplitPmtUsed; } set { _isSplitPmtUsed = value; OnPropertyChanged(nameof(IsSplitPmtUsed)); } }
+        public bool IsSplitPmtUsed { get => _isSplitPmtUsed; set => Set(ref _isSplitPmtUsed, value); }
         private ObservableCollection<TenderTypesEntity> _selectedPayment;
-        public ObservableCollection<TenderTypesEntity> SelectedPayment { get { return _selectedPayment; } set { _selectedPayment = value; OnPropertyChanged(nameof(SelectedPayment)); } }
+        public ObservableCollection<TenderTypesEntity> SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
         private string _accountNumber;
-        public string AccountNumber { get { return _accountNumber; } set { _accountNumber = value; OnPropertyChanged(nameof(AccountNumber)); } }
+        public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private bool _isOnAccount;
-        public bool IsOnAccount { get { return _isOnAccount; } set { _isOnAccount = value; OnPropertyChanged(nameof(IsOnAccount)); } }
+        public bool IsOnAccount { get => _isOnAccount; set => Set(ref _isOnAccount, value); }
         private string _customerCurrencyCode;
-        public string CustomerCurrencyCode { get { return _customerCurrencyCode; } set { _customerCurrencyCode = value; OnPropertyChanged(nameof(CustomerCurrencyCode)); } }
+        public string CustomerCurrencyCode { get => _customerCurrencyCode; set => Set(ref _customerCurrencyCode, value); }
         private bool _pL_NonIntegratedStock;
-        public bool PL_NonIntegratedStock { get { return _pL_NonIntegratedStock; } set { _pL_NonIntegratedStock = value; OnPropertyChanged(nameof(PL_NonIntegratedStock)); } }
+        public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private bool _pL_DepartmentsEnabled;
-        public bool PL_DepartmentsEnabled { get { return _pL_DepartmentsEnabled; } set { _pL_DepartmentsEnabled = value; OnPropertyChanged(nameof(PL_DepartmentsEnabled)); } }
+        public bool PL_DepartmentsEnabled { get => _pL_DepartmentsEnabled; set => Set(ref _pL_DepartmentsEnabled, value); }
         private string _splitPaymentTenderTypeEntities;
-        public string SplitPaymentTenderTypeEntities { get { return _splitPaymentTenderTypeEntities; } set { _splitPaymentTenderTypeEntities = value; OnPropertyChanged(nameof(SplitPaymentTenderTypeEntities)); } }
+        public string SplitPaymentTenderTypeEntities { get => _splitPaymentTenderTypeEntities; set => Set(ref _splitPaymentTenderTypeEntities, value); }
         private decimal _splitPaymentCashAmount;
-        public decimal SplitPaymentCashAmount { get { return _splitPaymentCashAmount; } set { _splitPaymentCashAmount = value; OnPropertyChanged(nameof(SplitPaymentCashAmount)); } }
+        public decimal SplitPaymentCashAmount { get => _splitPaymentCashAmount; set => Set(ref _splitPaymentCashAmount, value); }
         private decimal _splitPaymentChangeAmount;
-        public decimal SplitPaymentChangeAmount { get { return _splitPaymentChangeAmount; } set { _splitPaymentChangeAmount = value; OnPropertyChanged(nameof(SplitPaymentChangeAmount)); } }
+        public decimal SplitPaymentChangeAmount { get => _splitPaymentChangeAmount; set => Set(ref _splitPaymentChangeAmount, value); }
         private string _splitPaymentChangeAmountFormatted;
-        public string SplitPaymentChangeAmountFormatted { get { return _splitPaymentChangeAmountFormatted; } set { _splitPaymentChangeAmountFormatted = value; OnPropertyChanged(nameof(SplitPaymentChangeAmountFormatted)); } }
+        public string SplitPaymentChangeAmountFormatted { get => _splitPaymentChangeAmountFormatted; set => Set(ref _splitPaymentChangeAmountFormatted, value); }
         private decimal _orderTotalNonAccountPaymentSplitPmt;
-        public decimal OrderTotalNonAccountPaymentSplitPmt { get { return _orderTotalNonAccountPaymentSplitPmt; } set { _orderTotalNonAccountPaymentSplitPmt = value; OnPropertyChanged(nameof(OrderTotalNonAccountPaymentSplitPmt)); } }
+        public decimal OrderTotalNonAccountPaymentSplitPmt { get => _orderTotalNonAccountPaymentSplitPmt; set => Set(ref _orderTotalNonAccountPaymentSplitPmt, value); }
         private string _linkedAccountSession_AcctNo;
-        public string LinkedAccountSession_AcctNo { get { return _linkedAccountSession_AcctNo; } set { _linkedAccountSession_AcctNo = value; OnPropertyChanged(nameof(LinkedAccountSession_AcctNo)); } }
+        public string LinkedAccountSession_AcctNo { get => _linkedAccountSession_AcctNo; set => Set(ref _linkedAccountSession_AcctNo, value); }
         private string _linkedAcctDoc_Deposits;
-        public string LinkedAcctDoc_Deposits { get { return _linkedAcctDoc_Deposits; } set { _linkedAcctDoc_Deposits = value; OnPropertyChanged(nameof(LinkedAcctDoc_Deposits)); } }
+        public string LinkedAcctDoc_Deposits { get => _linkedAcctDoc_Deposits; set => Set(ref _linkedAcctDoc_Deposits, value); }
         private string _linkedAcctDoc_CurrencyExchange;
-        public string LinkedAcctDoc_CurrencyExchange { get { return _linkedAcctDoc_CurrencyExchange; } set { _linkedAcctDoc_CurrencyExchange = value; OnPropertyChanged(nameof(LinkedAcctDoc_CurrencyExchange)); } }
+        public string LinkedAcctDoc_CurrencyExchange { get => _linkedAcctDoc_CurrencyExchange; set => Set(ref _linkedAcctDoc_CurrencyExchange, value); }
         private string _linkedAcctDoc_CurrentEarnings;
-        public string LinkedAcctDoc_CurrentEarnings { get { return _linkedAcctDoc_CurrentEarnings; } set { _linkedAcctDoc_CurrentEarnings = value; OnPropertyChanged(nameof(LinkedAcctDoc_CurrentEarnings)); } }
+        public string LinkedAcctDoc_CurrentEarnings { get => _linkedAcctDoc_CurrentEarnings; set => Set(ref _linkedAcctDoc_CurrentEarnings, value); }
         private string _glLinkedAccountAR;
-        public string GlLinkedAccountAR { get { return _glLinkedAccountAR; } set { _glLinkedAccountAR = value; OnPropertyChanged(nameof(GlLinkedAccountAR)); } }
+        public string GlLinkedAccountAR { get => _glLinkedAccountAR; set => Set(ref _glLinkedAccountAR, value); }
         private string _glLinkedAccountWorkshop;
-        public string GlLinkedAccountWorkshop { get { return _glLinkedAccountWorkshop; } set { _glLinkedAccountWorkshop = value; OnPropertyChanged(nameof(GlLinkedAccountWorkshop)); } }
+        public string GlLinkedAccountWorkshop { get => _glLinkedAccountWorkshop; set => Set(ref _glLinkedAccountWorkshop, value); }
         private string _linkedAccountWorkInProgress;
-        public string LinkedAccountWorkInProgress { get { return _linkedAccountWorkInProgress; } set { _linkedAccountWorkInProgress = value; OnPropertyChanged(nameof(LinkedAccountWorkInProgress)); } }
+        public string LinkedAccountWorkInProgress { get => _linkedAccountWorkInProgress; set => Set(ref _linkedAccountWorkInProgress, value); }
         private string _gLHelper;
-        public string GLHelper { get { return _gLHelper; } set { _gLHelper = value; OnPropertyChanged(nameof(GLHelper)); } }
+        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private bool _taxNotSetup;
-        public bool TaxNotSetup { get { return _taxNotSetup; } set { _taxNotSetup = value; OnPropertyChanged(nameof(TaxNotSetup)); } }
+        public bool TaxNotSetup { get => _taxNotSetup; set => Set(ref _taxNotSetup, value); }
         private decimal _orderTotalNonAccountPaymentPlanDeposit;
-        public decimal OrderTotalNonAccountPaymentPlanDeposit { get { return _orderTotalNonAccountPaymentPlanDeposit; } set { _orderTotalNonAccountPaymentPlanDeposit = value; OnPropertyChanged(nameof(OrderTotalNonAccountPaymentPlanDeposit)); } }
+        public decimal OrderTotalNonAccountPaymentPlanDeposit { get => _orderTotalNonAccountPaymentPlanDeposit; set => Set(ref _orderTotalNonAccountPaymentPlanDeposit, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private string _selectedPaymentIndex;
-        public string SelectedPaymentIndex { get { return _selectedPaymentIndex; } set { _selectedPaymentIndex = value; OnPropertyChanged(nameof(SelectedPaymentIndex)); } }
+        public string SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
         private string _selectedDepartment;
-        public string SelectedDepartment { get { return _selectedDepartment; } set { _selectedDepartment = value; OnPropertyChanged(nameof(SelectedDepartment)); } }
+        public string SelectedDepartment { get => _selectedDepartment; set => Set(ref _selectedDepartment, value); }
         private string _selectedDepartmentIndex;
-        public string SelectedDepartmentIndex { get { return _selectedDepartmentIndex; } set { _selectedDepartmentIndex = value; OnPropertyChanged(nameof(SelectedDepartmentIndex)); } }
+        public string SelectedDepartmentIndex { get => _selectedDepartmentIndex; set => Set(ref _selectedDepartmentIndex, value); }
         private string _currentUserRCNumber;
-        public string CurrentUserRCNumber { get { return _currentUserRCNumber; } set { _currentUserRCNumber = value; OnPropertyChanged(nameof(CurrentUserRCNumber)); } }
+        public string CurrentUserRCNumber { get => _currentUserRCNumber; set => Set(ref _currentUserRCNumber, value); }
         private bool _isERPAR;
-        public bool IsERPAR { get { return _isERPAR; } set { _isERPAR = value; OnPropertyChanged(nameof(IsERPAR)); } }
+        public bool IsERPAR { get => _isERPAR; set => Set(ref _isERPAR, value); }
         private bool _isActivateERPIntegration;
-        public bool IsActivateERPIntegration { get { return _isActivateERPIntegration; } set { _isActivateERPIntegration = value; OnPropertyChanged(nameof(IsActivateERPIntegration)); } }
+        public bool IsActivateERPIntegration { get => _isActivateERPIntegration; set => Set(ref _isActivateERPIntegration, value); }
         private string _serialNumberAdjusts;
-        public string SerialNumberAdjusts { get { return _serialNumberAdjusts; } set { _serialNumberAdjusts = value; OnPropertyChanged(nameof(SerialNumberAdjusts)); } }
+        public string SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
         private string _invoiceData;
-        public string InvoiceData { get { return _invoiceData; } set { _invoiceData = value; OnPropertyChanged(nameof(InvoiceData)); } }
+        public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
         private bool _isDTLinesChanged;
-        public bool IsDTLinesChanged { get { return _isDTLinesChanged; } set { _isDTLinesChanged = value; OnPropertyChanged(nameof(IsDTLinesChanged)); } }
+        public bool IsDTLinesChanged { get => _isDTLinesChanged; set => Set(ref _isDTLinesChanged, value); }
         private string _inventoryRequisitionDocNumber;
-        public string InventoryRequisitionDocNumber { get { return _inventoryRequisitionDocNumber; } set { _inventoryRequisitionDocNumber = value; OnPropertyChanged(nameof(InventoryRequisitionDocNumber)); } }
+        public string InventoryRequisitionDocNumber { get => _inventoryRequisitionDocNumber; set => Set(ref _inventoryRequisitionDocNumber, value); }
         private ZambiaCountryTransactionHelperEntity _zambiaCountryTransactionHelperEntity;
-        public ZambiaCountryTransactionHelperEntity ZambiaCountryTransactionHelperEntity { get { return _zambiaCountryTransactionHelperEntity; } set { _zambiaCountryTransactionHelperEntity = value; OnPropertyChanged(nameof(ZambiaCountryTransactionHelperEntity)); } }
+        public ZambiaCountryTransactionHelperEntity ZambiaCountryTransactionHelperEntity { get => _zambiaCountryTransactionHelperEntity; set => Set(ref _zambiaCountryTransactionHelperEntity, value); }
         private KenyaCountryTransactionHelperEntity _kenyaCountryTransactionHelperEntity;
-        public KenyaCountryTransactionHelperEntity KenyaCountryTransactionHelperEntity { get { return _kenyaCountryTransactionHelperEntity; } set { _kenyaCountryTransactionHelperEntity = value; OnPropertyChanged(nameof(KenyaCountryTransactionHelperEntity)); } }
+        public KenyaCountryTransactionHelperEntity KenyaCountryTransactionHelperEntity { get => _kenyaCountryTransactionHelperEntity; set => Set(ref _kenyaCountryTransactionHelperEntity, value); }
         private bool _isUgandaCountryTransaction;
-        public bool IsUgandaCountryTransaction { get { return _isUgandaCountryTransaction; } set { _isUgandaCountryTransaction = value; OnPropertyChanged(nameof(IsUgandaCountryTransaction)); } }
+        public bool IsUgandaCountryTransaction { get => _isUgandaCountryTransaction; set => Set(ref _isUgandaCountryTransaction, value); }
         private bool _isAdjustWithoutChangeInQty;
-        public bool IsAdjustWithoutChangeInQty { get { return _isAdjustWithoutChangeInQty; } set { _isAdjustWithoutChangeInQty = value; OnPropertyChanged(nameof(IsAdjustWithoutChangeInQty)); } }
+        public bool IsAdjustWithoutChangeInQty { get => _isAdjustWithoutChangeInQty; set => Set(ref _isAdjustWithoutChangeInQty, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _sOClear;
-        public string SOClear { get { return _sOClear; } set { _sOClear = value; OnPropertyChanged(nameof(SOClear)); } }
+        public string SOClear { get => _sOClear; set => Set(ref _sOClear, value); }
         private List<AuthorizeTrackingEntity> _authorizeTrackingList;
-        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get { return _authorizeTrackingList; } set { _authorizeTrackingList = value; OnPropertyChanged(nameof(AuthorizeTrackingList)); } }
+        public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get => _authorizeTrackingList; set => Set(ref _authorizeTrackingList, value); }
         private string _vATNoText;
-        public string VATNoText { get { return _vATNoText; } set { _vATNoText = value; OnPropertyChanged(nameof(VATNoText)); } }
+        public string VATNoText { get => _vATNoText; set => Set(ref _vATNoText, value); }
         private EFDInvoiceEntity _eFDInvoiceEntity;
-        public EFDInvoiceEntity EFDInvoiceEntity { get { return _eFDInvoiceEntity; } set { _eFDInvoiceEntity = value; OnPropertyChanged(nameof(EFDInvoiceEntity)); } }
+        public EFDInvoiceEntity EFDInvoiceEntity { get => _eFDInvoiceEntity; set => Set(ref _eFDInvoiceEntity, value); }
         private string _lPO;
-        public string LPO { get { return _lPO; } set { _lPO = value; OnPropertyChanged(nameof(LPO)); } }
+        public string LPO { get => _lPO; set => Set(ref _lPO, value); }
         private bool _isPJToWQ;
-        public bool IsPJToWQ { get { return _isPJToWQ; } set { _isPJToWQ = value; OnPropertyChanged(nameof(IsPJToWQ)); } }
+        public bool IsPJToWQ { get => _isPJToWQ; set => Set(ref _isPJToWQ, value); }
         private string _selectedPaymentCurrency;
-        public string SelectedPaymentCurrency { get { return _selectedPaymentCurrency; } set { _selectedPaymentCurrency = value; OnPropertyChanged(nameof(SelectedPaymentCurrency)); } }
+        public string SelectedPaymentCurrency { get => _selectedPaymentCurrency; set => Set(ref _selectedPaymentCurrency, value); }
         private decimal _selectedPaymentExchangeValue;
-        public decimal SelectedPaymentExchangeValue { get { return _selectedPaymentExchangeValue; } set { _selectedPaymentExchangeValue = value; OnPropertyChanged(nameof(SelectedPaymentExchangeValue)); } }
+        public decimal SelectedPaymentExchangeValue { get => _selectedPaymentExchangeValue; set => Set(ref _selectedPaymentExchangeValue, value); }
         private bool _selectedPaymentIsForeign;
-        public bool SelectedPaymentIsForeign { get { return _selectedPaymentIsForeign; } set { _selectedPaymentIsForeign = value; OnPropertyChanged(nameof(SelectedPaymentIsForeign)); } }
+        public bool SelectedPaymentIsForeign { get => _selectedPaymentIsForeign; set => Set(ref _selectedPaymentIsForeign, value); }
         private string _fEFTPaymentList;
-        public string FEFTPaymentList { get { return _fEFTPaymentList; } set { _fEFTPaymentList = value; OnPropertyChanged(nameof(FEFTPaymentList)); } }
+        public string FEFTPaymentList { get => _fEFTPaymentList; set => Set(ref _fEFTPaymentList, value); }
         private bool _isMaintainCenters;
-        public bool IsMaintainCenters { get { return _isMaintainCenters; } set { _isMaintainCenters = value; OnPropertyChanged(nameof(IsMaintainCenters)); } }
+        public bool IsMaintainCenters { get => _isMaintainCenters; set => Set(ref _isMaintainCenters, value); }
         private int _centersRemoved;
-        public int CentersRemoved { get { return _centersRemoved; } set { _centersRemoved = value; OnPropertyChanged(nameof(CentersRemoved)); } }
+        public int CentersRemoved { get => _centersRemoved; set => Set(ref _centersRemoved, value); }
         private bool _isProjNotAllocAll;
-        public bool IsProjNotAllocAll { get { return _isProjNotAllocAll; } set { _isProjNotAllocAll = value; OnPropertyChanged(nameof(IsProjNotAllocAll)); } }
+        public bool IsProjNotAllocAll { get => _isProjNotAllocAll; set => Set(ref _isProjNotAllocAll, value); }
     }
 
     public partial class WorkshopWIPCompDTEntity : BaseEntity
     {
         private decimal _returnQty;
-        public decimal ReturnQty { get { return _returnQty; } set { _returnQty = value; OnPropertyChanged(nameof(ReturnQty)); } }
+        public decimal ReturnQty { get => _returnQty; set => Set(ref _returnQty, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _binId;
-        public string BinId { get { return _binId; } set { _binId = value; OnPropertyChanged(nameof(BinId)); } }
+        public string BinId { get => _binId; set => Set(ref _binId, value); }
         private decimal _postQty;
-        public decimal PostQty { get { return _postQty; } set { _postQty = value; OnPropertyChanged(nameof(PostQty)); } }
+        public decimal PostQty { get => _postQty; set => Set(ref _postQty, value); }
         private decimal? _postedQty;
-        public decimal? PostedQty { get { return _postedQty; } set { _postedQty = value; OnPropertyChanged(nameof(PostedQty)); } }
+        public decimal? PostedQty { get => _postedQty; set => Set(ref _postedQty, value); }
         private bool _isSerailType;
-        public bool IsSerailType { get { return _isSerailType; } set { _isSerailType = value; OnPropertyChanged(nameof(IsSerailType)); } }
+        public bool IsSerailType { get => _isSerailType; set => Set(ref _isSerailType, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private int _rowId;
-        public int RowId { get { return _rowId; } set { _rowId = value; OnPropertyChanged(nameof(RowId)); } }
+        public int RowId { get => _rowId; set => Set(ref _rowId, value); }
         private List<SerialNumberEntity> _userData;
-        public List<SerialNumberEntity> UserData { get { return _userData; } set { _userData = value; OnPropertyChanged(nameof(UserData)); } }
+        public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private int _currentQtyType;
-        public int CurrentQtyType { get { return _currentQtyType; } set { _currentQtyType = value; OnPropertyChanged(nameof(CurrentQtyType)); } }
+        public int CurrentQtyType { get => _currentQtyType; set => Set(ref _currentQtyType, value); }
         private string _serialOrLot;
-        public string SerialOrLot { get { return _serialOrLot; } set { _serialOrLot = value; OnPropertyChanged(nameof(SerialOrLot)); } }
+        public string SerialOrLot { get => _serialOrLot; set => Set(ref _serialOrLot, value); }
         private int _itemType;
-        public int ItemType { get { return _itemType; } set { _itemType = value; OnPropertyChanged(nameof(ItemType)); } }
+        public int ItemType { get => _itemType; set => Set(ref _itemType, value); }
         private string _binLocation;
-        public string BinLocation { get { return _binLocation; } set { _binLocation = value; OnPropertyChanged(nameof(BinLocation)); } }
+        public string BinLocation { get => _binLocation; set => Set(ref _binLocation, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _binCode;
-        public string BinCode { get { return _binCode; } set { _binCode = value; OnPropertyChanged(nameof(BinCode)); } }
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
         private decimal _oldQty;
-        public decimal OldQty { get { return _oldQty; } set { _oldQty = value; OnPropertyChanged(nameof(OldQty)); } }
+        public decimal OldQty { get => _oldQty; set => Set(ref _oldQty, value); }
         private decimal _jobQty;
-        public decimal JobQty { get { return _jobQty; } set { _jobQty = value; OnPropertyChanged(nameof(JobQty)); } }
+        public decimal JobQty { get => _jobQty; set => Set(ref _jobQty, value); }
         private string _oldLocation;
-        public string OldLocation { get { return _oldLocation; } set { _oldLocation = value; OnPropertyChanged(nameof(OldLocation)); } }
+        public string OldLocation { get => _oldLocation; set => Set(ref _oldLocation, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private decimal _buyoutCost;
-        public decimal BuyoutCost { get { return _buyoutCost; } set { _buyoutCost = value; OnPropertyChanged(nameof(BuyoutCost)); } }
+        public decimal BuyoutCost { get => _buyoutCost; set => Set(ref _buyoutCost, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private string _typeDesc;
-        public string TypeDesc { get { return _typeDesc; } set { _typeDesc = value; OnPropertyChanged(nameof(TypeDesc)); } }
+        public string TypeDesc { get => _typeDesc; set => Set(ref _typeDesc, value); }
         private bool _isDimensionExist;
-        public bool IsDimensionExist { get { return _isDimensionExist; } set { _isDimensionExist = value; OnPropertyChanged(nameof(IsDimensionExist)); } }
+        public bool IsDimensionExist { get => _isDimensionExist; set => Set(ref _isDimensionExist, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private decimal _postedAmount;
-        public decimal PostedAmount { get { return _postedAmount; } set { _postedAmount = value; OnPropertyChanged(nameof(PostedAmount)); } }
+        public decimal PostedAmount { get => _postedAmount; set => Set(ref _postedAmount, value); }
         private decimal _postAmount;
-        public decimal PostAmount { get { return _postAmount; } set { _postAmount = value; OnPropertyChanged(nameof(PostAmount)); } }
+        public decimal PostAmount { get => _postAmount; set => Set(ref _postAmount, value); }
         private bool _isNewAddedRecord;
-        public bool IsNewAddedRecord { get { return _isNewAddedRecord; } set { _isNewAddedRecord = value; OnPropertyChanged(nameof(IsNewAddedRecord)); } }
+        public bool IsNewAddedRecord { get => _isNewAddedRecord; set => Set(ref _isNewAddedRecord, value); }
         private decimal _lastReceivedCost;
-        public decimal LastReceivedCost { get { return _lastReceivedCost; } set { _lastReceivedCost = value; OnPropertyChanged(nameof(LastReceivedCost)); } }
+        public decimal LastReceivedCost { get => _lastReceivedCost; set => Set(ref _lastReceivedCost, value); }
         private decimal _standardCost;
-        public decimal StandardCost { get { return _standardCost; } set { _standardCost = value; OnPropertyChanged(nameof(StandardCost)); } }
+        public decimal StandardCost { get => _standardCost; set => Set(ref _standardCost, value); }
         private int _processDocDTID;
-        public int ProcessDocDTID { get { return _processDocDTID; } set { _processDocDTID = value; OnPropertyChanged(nameof(ProcessDocDTID)); } }
+        public int ProcessDocDTID { get => _processDocDTID; set => Set(ref _processDocDTID, value); }
         private string _compCode;
-        public string CompCode { get { return _compCode; } set { _compCode = value; OnPropertyChanged(nameof(CompCode)); } }
+        public string CompCode { get => _compCode; set => Set(ref _compCode, value); }
         private bool _isMethod;
-        public bool IsMethod { get { return _isMethod; } set { _isMethod = value; OnPropertyChanged(nameof(IsMethod)); } }
+        public bool IsMethod { get => _isMethod; set => Set(ref _isMethod, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _docLineNumber;
-        public string DocLineNumber { get { return _docLineNumber; } set { _docLineNumber = value; OnPropertyChanged(nameof(DocLineNumber)); } }
+        public string DocLineNumber { get => _docLineNumber; set => Set(ref _docLineNumber, value); }
         private bool _isDeletedRowFromIJB;
-        public bool IsDeletedRowFromIJB { get { return _isDeletedRowFromIJB; } set { _isDeletedRowFromIJB = value; OnPropertyChanged(nameof(IsDeletedRowFromIJB)); } }
+        public bool IsDeletedRowFromIJB { get => _isDeletedRowFromIJB; set => Set(ref _isDeletedRowFromIJB, value); }
     }
 
     public partial class WorkshopWIPEntity : BaseEntity
     {
         private string _wIPDocID;
-        public string WIPDocID { get { return _wIPDocID; } set { _wIPDocID = value; OnPropertyChanged(nameof(WIPDocID)); } }
+        public string WIPDocID { get => _wIPDocID; set => Set(ref _wIPDocID, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jBDocID;
-        public string JBDocID { get { return _jBDocID; } set { _jBDocID = value; OnPropertyChanged(nameof(JBDocID)); } }
+        public string JBDocID { get => _jBDocID; set => Set(ref _jBDocID, value); }
         private string _ownerCode;
-        public string OwnerCode { get { return _ownerCode; } set { _ownerCode = value; OnPropertyChanged(nameof(OwnerCode)); } }
+        public string OwnerCode { get => _ownerCode; set => Set(ref _ownerCode, value); }
         private long _jourID;
-        public long JourID { get { return _jourID; } set { _jourID = value; OnPropertyChanged(nameof(JourID)); } }
+        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
     }
 
     public partial class WorkshopWIPReportEntity : BaseEntity
     {
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
-        public string JobNumber { get { return _jobNumber; } set { _jobNumber = value; OnPropertyChanged(nameof(JobNumber)); } }
+        public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private decimal _jobQty;
-        public decimal JobQty { get { return _jobQty; } set { _jobQty = value; OnPropertyChanged(nameof(JobQty)); } }
+        public decimal JobQty { get => _jobQty; set => Set(ref _jobQty, value); }
         private decimal _issuedQty;
-        public decimal IssuedQty { get { return _issuedQty; } set { _issuedQty = value; OnPropertyChanged(nameof(IssuedQty)); } }
+        public decimal IssuedQty { get => _issuedQty; set => Set(ref _issuedQty, value); }
         private decimal _issuedAmount;
-        public decimal IssuedAmount { get { return _issuedAmount; } set { _issuedAmount = value; OnPropertyChanged(nameof(IssuedAmount)); } }
+        public decimal IssuedAmount { get => _issuedAmount; set => Set(ref _issuedAmount, value); }
         private string _wIPNumber;
-        public string WIPNumber { get { return _wIPNumber; } set { _wIPNumber = value; OnPropertyChanged(nameof(WIPNumber)); } }
+        public string WIPNumber { get => _wIPNumber; set => Set(ref _wIPNumber, value); }
     }
 
     public partial class YearEndReturnDataEntity : BaseEntity
     {
         private string _proposedYearStart;
-        public string ProposedYearStart { get { return _proposedYearStart; } set { _proposedYearStart = value; OnPropertyChanged(nameof(ProposedYearStart)); } }
+        public string ProposedYearStart { get => _proposedYearStart; set => Set(ref _proposedYearStart, value); }
         private string _proposedYearEnd;
-        public string ProposedYearEnd { get { return _proposedYearEnd; } set { _proposedYearEnd = value; OnPropertyChanged(nameof(ProposedYearEnd)); } }
+        public string ProposedYearEnd { get => _proposedYearEnd; set => Set(ref _proposedYearEnd, value); }
         private string _earliest;
-        public string Earliest { get { return _earliest; } set { _earliest = value; OnPropertyChanged(nameof(Earliest)); } }
+        public string Earliest { get => _earliest; set => Set(ref _earliest, value); }
     }
 
     public partial class vw_PO_Vendor_MonthlyEntity : BaseEntity
     {
         private string _vendorEmpName;
-        public string VendorEmpName { get { return _vendorEmpName; } set { _vendorEmpName = value; OnPropertyChanged(nameof(VendorEmpName)); } }
+        public string VendorEmpName { get => _vendorEmpName; set => Set(ref _vendorEmpName, value); }
         private string _vendDesc;
-        public string VendDesc { get { return _vendDesc; } set { _vendDesc = value; OnPropertyChanged(nameof(VendDesc)); } }
+        public string VendDesc { get => _vendDesc; set => Set(ref _vendDesc, value); }
         private decimal _monthlyDeptLimitIncl;
-        public decimal MonthlyDeptLimitIncl { get { return _monthlyDeptLimitIncl; } set { _monthlyDeptLimitIncl = value; OnPropertyChanged(nameof(MonthlyDeptLimitIncl)); } }
+        public decimal MonthlyDeptLimitIncl { get => _monthlyDeptLimitIncl; set => Set(ref _monthlyDeptLimitIncl, value); }
         private string _approverType;
-        public string ApproverType { get { return _approverType; } set { _approverType = value; OnPropertyChanged(nameof(ApproverType)); } }
+        public string ApproverType { get => _approverType; set => Set(ref _approverType, value); }
         private bool _isInsert;
-        public bool IsInsert { get { return _isInsert; } set { _isInsert = value; OnPropertyChanged(nameof(IsInsert)); } }
+        public bool IsInsert { get => _isInsert; set => Set(ref _isInsert, value); }
     }
 }

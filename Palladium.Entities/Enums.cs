@@ -89,4 +89,16 @@ namespace Palladium.Entities
         ReqRec = 4,
     }
 
+    public enum AccountType
+    {
+        Liabilities = 0,
+        Expense = 1,
+        Assets = 2,
+        Income = 3,
+        Equity = 4,
+        CurrentEarnings = 5,
+        Financial = 6,
+        Revenue = 7,
+    }
+
 }

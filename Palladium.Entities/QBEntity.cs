@@ -37,7 +37,7 @@ namespace Palladium.Entities
         public partial class VersionEntity : BaseEntity
         {
             private bool _isServerRunning;
-            public bool IsServerRunning { get { return _isServerRunning; } set { _isServerRunning = value; OnPropertyChanged(nameof(IsServerRunning)); } }
+            public bool IsServerRunning { get => _isServerRunning; set => Set(ref _isServerRunning, value); }
         }
     }
 }

@@ -7,16 +7,4 @@ namespace Palladium.Common.Constants
         INV = 0,
     }
 
-    public enum AccountType
-    {
-        Liabilities = 0,
-        Expense = 1,
-        Assets = 2,
-        Income = 3,
-        Equity = 4,
-        CurrentEarnings = 5,
-        Financial = 6,
-        Revenue = 7,
-    }
-
 }

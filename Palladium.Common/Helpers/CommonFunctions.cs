@@ -159,7 +159,7 @@ namespace Palladium.Common.Helpers
                     string.Equals(value.ToString(), description, StringComparison.OrdinalIgnoreCase))
                     return (T)(object)value;
             }
-            throw new ArgumentException(string.Format("\"{0}\" is not a value of {1}.", description, typeof(T).Name), nameof(description));
+            throw new System.ArgumentException(string.Format("\"{0}\" is not a value of {1}.", description, typeof(T).Name), nameof(description));
         }
 
         /// <summary>The member with the given number.</summary>
@@ -719,6 +719,39 @@ namespace Palladium.Common.Helpers
                 using (var thumbnail = new System.Drawing.Bitmap(original, new System.Drawing.Size(Math.Max(1, (int)(original.Width * scale)), Math.Max(1, (int)(original.Height * scale)))))
                     thumbnail.Save(path, System.Drawing.Imaging.ImageFormat.Png);
             }
+        }
+
+        /// <summary>
+        /// The map position of an address, from the geocoding service named by the
+        /// "GeocodingAddress" app setting (a search address that answers
+        /// "?format=json&amp;limit=1&amp;q=..." with [{"lat":..,"lon":..}]). No setting, no match or no
+        /// answer gives 0, 0.
+        /// </summary>
+        public static LatitudeLongitudeEntity GetLaitudeLongitude(string address)
+        {
+            var position = new LatitudeLongitudeEntity();
+            string service = System.Configuration.ConfigurationManager.AppSettings["GeocodingAddress"];
+            if (string.IsNullOrWhiteSpace(service) || string.IsNullOrWhiteSpace(address))
+                return position;
+            try
+            {
+                using (var client = new System.Net.Http.HttpClient())
+                {
+                    client.DefaultRequestHeaders.UserAgent.ParseAdd("Palladium");
+                    string url = service + (service.Contains("?") ? "&" : "?") + "format=json&limit=1&q=" + Uri.EscapeDataString(address.Trim());
+                    string json = System.Threading.Tasks.Task.Run(() => client.GetStringAsync(url)).GetAwaiter().GetResult();
+                    var first = Newtonsoft.Json.Linq.JArray.Parse(json).FirstOrDefault();
+                    if (first != null)
+                    {
+                        position.Latitude = double.Parse((string)first["lat"], CultureInfo.InvariantCulture);
+                        position.Longitude = double.Parse((string)first["lon"], CultureInfo.InvariantCulture);
+                    }
+                }
+            }
+            catch (Exception ex) when (ex is System.Net.Http.HttpRequestException || ex is Newtonsoft.Json.JsonException || ex is FormatException)
+            {
+            }
+            return position;
         }
 
         #endregion

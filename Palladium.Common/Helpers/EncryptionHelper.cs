@@ -19,7 +19,7 @@ namespace Palladium.Common.Helpers
         private static Aes CreateAes(string passPhrase)
         {
             if (string.IsNullOrEmpty(passPhrase))
-                throw new ArgumentException("An encryption key is required.", nameof(passPhrase));
+                throw new System.ArgumentException("An encryption key is required.", nameof(passPhrase));
             var aes = Aes.Create();
             aes.Mode = CipherMode.CBC;
             aes.Padding = PaddingMode.PKCS7;

@@ -30,44 +30,44 @@ namespace Palladium.Entities.AccountsPayable
     public partial class PurchasesData : BaseEntity
     {
         private string _saleList;
-        public string saleList { get { return _saleList; } set { _saleList = value; OnPropertyChanged(nameof(saleList)); } }
+        public string saleList { get => _saleList; set => Set(ref _saleList, value); }
     }
 
     public partial class RptETIMSPurchasesSummaryEntity : BaseEntity
     {
         private string _pmtType;
-        public string pmtType { get { return _pmtType; } set { _pmtType = value; OnPropertyChanged(nameof(pmtType)); } }
+        public string pmtType { get => _pmtType; set => Set(ref _pmtType, value); }
         private string _tPIN;
-        public string TPIN { get { return _tPIN; } set { _tPIN = value; OnPropertyChanged(nameof(TPIN)); } }
+        public string TPIN { get => _tPIN; set => Set(ref _tPIN, value); }
         private string _vendName;
-        public string VendName { get { return _vendName; } set { _vendName = value; OnPropertyChanged(nameof(VendName)); } }
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private string _spplrTpin;
-        public string spplrTpin { get { return _spplrTpin; } set { _spplrTpin = value; OnPropertyChanged(nameof(spplrTpin)); } }
+        public string spplrTpin { get => _spplrTpin; set => Set(ref _spplrTpin, value); }
         private string _spplrNm;
-        public string spplrNm { get { return _spplrNm; } set { _spplrNm = value; OnPropertyChanged(nameof(spplrNm)); } }
+        public string spplrNm { get => _spplrNm; set => Set(ref _spplrNm, value); }
         private long _spplrInvcNo;
-        public long spplrInvcNo { get { return _spplrInvcNo; } set { _spplrInvcNo = value; OnPropertyChanged(nameof(spplrInvcNo)); } }
+        public long spplrInvcNo { get => _spplrInvcNo; set => Set(ref _spplrInvcNo, value); }
         private string _spplrBhfId;
-        public string spplrBhfId { get { return _spplrBhfId; } set { _spplrBhfId = value; OnPropertyChanged(nameof(spplrBhfId)); } }
+        public string spplrBhfId { get => _spplrBhfId; set => Set(ref _spplrBhfId, value); }
         private string _rcptTyCd;
-        public string rcptTyCd { get { return _rcptTyCd; } set { _rcptTyCd = value; OnPropertyChanged(nameof(rcptTyCd)); } }
+        public string rcptTyCd { get => _rcptTyCd; set => Set(ref _rcptTyCd, value); }
         private string _pmtTyCd;
-        public string pmtTyCd { get { return _pmtTyCd; } set { _pmtTyCd = value; OnPropertyChanged(nameof(pmtTyCd)); } }
+        public string pmtTyCd { get => _pmtTyCd; set => Set(ref _pmtTyCd, value); }
         private string _cfmDt;
-        public string cfmDt { get { return _cfmDt; } set { _cfmDt = value; OnPropertyChanged(nameof(cfmDt)); } }
+        public string cfmDt { get => _cfmDt; set => Set(ref _cfmDt, value); }
         private string _salesDt;
-        public string salesDt { get { return _salesDt; } set { _salesDt = value; OnPropertyChanged(nameof(salesDt)); } }
+        public string salesDt { get => _salesDt; set => Set(ref _salesDt, value); }
         private string _stockRlsDt;
-        public string stockRlsDt { get { return _stockRlsDt; } set { _stockRlsDt = value; OnPropertyChanged(nameof(stockRlsDt)); } }
+        public string stockRlsDt { get => _stockRlsDt; set => Set(ref _stockRlsDt, value); }
         private int _totItemCnt;
-        public int totItemCnt { get { return _totItemCnt; } set { _totItemCnt = value; OnPropertyChanged(nameof(totItemCnt)); } }
+        public int totItemCnt { get => _totItemCnt; set => Set(ref _totItemCnt, value); }
         private decimal _totTaxblAmt;
-        public decimal totTaxblAmt { get { return _totTaxblAmt; } set { _totTaxblAmt = value; OnPropertyChanged(nameof(totTaxblAmt)); } }
+        public decimal totTaxblAmt { get => _totTaxblAmt; set => Set(ref _totTaxblAmt, value); }
         private decimal _totTaxAmt;
-        public decimal totTaxAmt { get { return _totTaxAmt; } set { _totTaxAmt = value; OnPropertyChanged(nameof(totTaxAmt)); } }
+        public decimal totTaxAmt { get => _totTaxAmt; set => Set(ref _totTaxAmt, value); }
         private decimal _totAmt;
-        public decimal totAmt { get { return _totAmt; } set { _totAmt = value; OnPropertyChanged(nameof(totAmt)); } }
+        public decimal totAmt { get => _totAmt; set => Set(ref _totAmt, value); }
         private string _remark;
-        public string remark { get { return _remark; } set { _remark = value; OnPropertyChanged(nameof(remark)); } }
+        public string remark { get => _remark; set => Set(ref _remark, value); }
     }
 }

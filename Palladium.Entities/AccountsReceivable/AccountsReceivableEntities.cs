@@ -30,104 +30,104 @@ namespace Palladium.Entities.AccountsReceivable
     public partial class DeliveryCostsEntity : BaseEntity
     {
         private decimal _deliveryCost;
-        public decimal DeliveryCost { get { return _deliveryCost; } set { _deliveryCost = value; OnPropertyChanged(nameof(DeliveryCost)); } }
+        public decimal DeliveryCost { get => _deliveryCost; set => Set(ref _deliveryCost, value); }
         private int _billingMethod;
-        public int BillingMethod { get { return _billingMethod; } set { _billingMethod = value; OnPropertyChanged(nameof(BillingMethod)); } }
+        public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _partDescription;
-        public string PartDescription { get { return _partDescription; } set { _partDescription = value; OnPropertyChanged(nameof(PartDescription)); } }
+        public string PartDescription { get => _partDescription; set => Set(ref _partDescription, value); }
         private bool _isInclude;
-        public bool IsInclude { get { return _isInclude; } set { _isInclude = value; OnPropertyChanged(nameof(IsInclude)); } }
+        public bool IsInclude { get => _isInclude; set => Set(ref _isInclude, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private string _stockUnit;
-        public string StockUnit { get { return _stockUnit; } set { _stockUnit = value; OnPropertyChanged(nameof(StockUnit)); } }
+        public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _displayPriceEaInc;
-        public string DisplayPriceEaInc { get { return _displayPriceEaInc; } set { _displayPriceEaInc = value; OnPropertyChanged(nameof(DisplayPriceEaInc)); } }
+        public string DisplayPriceEaInc { get => _displayPriceEaInc; set => Set(ref _displayPriceEaInc, value); }
     }
 
     public partial class EmailsBatchEntity : BaseEntity
     {
         private string _attachments;
-        public string Attachments { get { return _attachments; } set { _attachments = value; OnPropertyChanged(nameof(Attachments)); } }
+        public string Attachments { get => _attachments; set => Set(ref _attachments, value); }
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
     }
 
     public partial class InvItemContainersEntity : BaseEntity
     {
         private string _itemNumber;
-        public string ItemNumber { get { return _itemNumber; } set { _itemNumber = value; OnPropertyChanged(nameof(ItemNumber)); } }
+        public string ItemNumber { get => _itemNumber; set => Set(ref _itemNumber, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _locationName;
-        public string LocationName { get { return _locationName; } set { _locationName = value; OnPropertyChanged(nameof(LocationName)); } }
+        public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
         private Guid _idGuid;
-        public Guid IdGuid { get { return _idGuid; } set { _idGuid = value; OnPropertyChanged(nameof(IdGuid)); } }
+        public Guid IdGuid { get => _idGuid; set => Set(ref _idGuid, value); }
         private string _locationDesc;
-        public string LocationDesc { get { return _locationDesc; } set { _locationDesc = value; OnPropertyChanged(nameof(LocationDesc)); } }
+        public string LocationDesc { get => _locationDesc; set => Set(ref _locationDesc, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private decimal _containerItems;
-        public decimal ContainerItems { get { return _containerItems; } set { _containerItems = value; OnPropertyChanged(nameof(ContainerItems)); } }
+        public decimal ContainerItems { get => _containerItems; set => Set(ref _containerItems, value); }
         private int _decimalQuantity;
-        public int DecimalQuantity { get { return _decimalQuantity; } set { _decimalQuantity = value; OnPropertyChanged(nameof(DecimalQuantity)); } }
+        public int DecimalQuantity { get => _decimalQuantity; set => Set(ref _decimalQuantity, value); }
         private bool _isRoundUp;
-        public bool IsRoundUp { get { return _isRoundUp; } set { _isRoundUp = value; OnPropertyChanged(nameof(IsRoundUp)); } }
+        public bool IsRoundUp { get => _isRoundUp; set => Set(ref _isRoundUp, value); }
     }
 
     public partial class OrderDocDADTBinEntity : BaseEntity
     {
         private int _ordDADocID;
-        public int OrdDADocID { get { return _ordDADocID; } set { _ordDADocID = value; OnPropertyChanged(nameof(OrdDADocID)); } }
+        public int OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _binID;
-        public string BinID { get { return _binID; } set { _binID = value; OnPropertyChanged(nameof(BinID)); } }
+        public string BinID { get => _binID; set => Set(ref _binID, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
     }
 
     public partial class OrderDocDADTSerialEntity : BaseEntity
     {
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private int _serialLotType;
-        public int SerialLotType { get { return _serialLotType; } set { _serialLotType = value; OnPropertyChanged(nameof(SerialLotType)); } }
+        public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isExpiryDate;
-        public bool IsExpiryDate { get { return _isExpiryDate; } set { _isExpiryDate = value; OnPropertyChanged(nameof(IsExpiryDate)); } }
+        public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _unit;
-        public string Unit { get { return _unit; } set { _unit = value; OnPropertyChanged(nameof(Unit)); } }
+        public string Unit { get => _unit; set => Set(ref _unit, value); }
         private DateTime? _expiryDate;
-        public DateTime? ExpiryDate { get { return _expiryDate; } set { _expiryDate = value; OnPropertyChanged(nameof(ExpiryDate)); } }
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private bool _isDimensionExist;
-        public bool IsDimensionExist { get { return _isDimensionExist; } set { _isDimensionExist = value; OnPropertyChanged(nameof(IsDimensionExist)); } }
+        public bool IsDimensionExist { get => _isDimensionExist; set => Set(ref _isDimensionExist, value); }
         private string _dimension;
-        public string Dimension { get { return _dimension; } set { _dimension = value; OnPropertyChanged(nameof(Dimension)); } }
+        public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
         private string _binID;
-        public string BinID { get { return _binID; } set { _binID = value; OnPropertyChanged(nameof(BinID)); } }
+        public string BinID { get => _binID; set => Set(ref _binID, value); }
         private string _binCode;
-        public string BinCode { get { return _binCode; } set { _binCode = value; OnPropertyChanged(nameof(BinCode)); } }
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
     }
 
     public partial class SalesDocumentEntity : BaseEntity
     {
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
         private string _documentNumber;
-        public string DocumentNumber { get { return _documentNumber; } set { _documentNumber = value; OnPropertyChanged(nameof(DocumentNumber)); } }
+        public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
     }
 }

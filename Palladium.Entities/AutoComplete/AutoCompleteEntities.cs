@@ -30,36 +30,36 @@ namespace Palladium.Entities.AutoComplete
     public partial class OfflineChangeUserEntity : BaseEntity
     {
         private string _changeUserData;
-        public string ChangeUserData { get { return _changeUserData; } set { _changeUserData = value; OnPropertyChanged(nameof(ChangeUserData)); } }
+        public string ChangeUserData { get => _changeUserData; set => Set(ref _changeUserData, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
     }
 
     public partial class OfflineInvoiceDTEntity : BaseEntity
     {
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _invoiceData;
-        public string InvoiceData { get { return _invoiceData; } set { _invoiceData = value; OnPropertyChanged(nameof(InvoiceData)); } }
+        public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
     }
 
     public partial class OfflineOrderAndQuoteDTEntity : BaseEntity
     {
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _documentType;
-        public string DocumentType { get { return _documentType; } set { _documentType = value; OnPropertyChanged(nameof(DocumentType)); } }
+        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private string _invoiceData;
-        public string InvoiceData { get { return _invoiceData; } set { _invoiceData = value; OnPropertyChanged(nameof(InvoiceData)); } }
+        public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
     }
 
     public partial class ReceiptAmountDetailsEntity : BaseEntity
     {
         private decimal _receiptAmount;
-        public decimal ReceiptAmount { get { return _receiptAmount; } set { _receiptAmount = value; OnPropertyChanged(nameof(ReceiptAmount)); } }
+        public decimal ReceiptAmount { get => _receiptAmount; set => Set(ref _receiptAmount, value); }
         private decimal _depositAmount;
-        public decimal DepositAmount { get { return _depositAmount; } set { _depositAmount = value; OnPropertyChanged(nameof(DepositAmount)); } }
+        public decimal DepositAmount { get => _depositAmount; set => Set(ref _depositAmount, value); }
         private string _balanceDue;
-        public string BalanceDue { get { return _balanceDue; } set { _balanceDue = value; OnPropertyChanged(nameof(BalanceDue)); } }
+        public string BalanceDue { get => _balanceDue; set => Set(ref _balanceDue, value); }
     }
 }

@@ -30,22 +30,22 @@ namespace Palladium.Entities.Business
     public partial class ImportLayoutEntity : BaseEntity
     {
         private string _layoutName;
-        public string LayoutName { get { return _layoutName; } set { _layoutName = value; OnPropertyChanged(nameof(LayoutName)); } }
+        public string LayoutName { get => _layoutName; set => Set(ref _layoutName, value); }
         private ObservableCollection<ImportLayoutMapping> _importLayoutMappings;
-        public ObservableCollection<ImportLayoutMapping> ImportLayoutMappings { get { return _importLayoutMappings; } set { _importLayoutMappings = value; OnPropertyChanged(nameof(ImportLayoutMappings)); } }
+        public ObservableCollection<ImportLayoutMapping> ImportLayoutMappings { get => _importLayoutMappings; set => Set(ref _importLayoutMappings, value); }
         private int _importFileType;
-        public int ImportFileType { get { return _importFileType; } set { _importFileType = value; OnPropertyChanged(nameof(ImportFileType)); } }
+        public int ImportFileType { get => _importFileType; set => Set(ref _importFileType, value); }
     }
 
     public partial class ImportLayoutMapping : BaseEntity
     {
         private string _destField;
-        public string DestField { get { return _destField; } set { _destField = value; OnPropertyChanged(nameof(DestField)); } }
+        public string DestField { get => _destField; set => Set(ref _destField, value); }
         private string _sourceField;
-        public string SourceField { get { return _sourceField; } set { _sourceField = value; OnPropertyChanged(nameof(SourceField)); } }
+        public string SourceField { get => _sourceField; set => Set(ref _sourceField, value); }
         private int _sourceFieldId;
-        public int SourceFieldId { get { return _sourceFieldId; } set { _sourceFieldId = value; OnPropertyChanged(nameof(SourceFieldId)); } }
+        public int SourceFieldId { get => _sourceFieldId; set => Set(ref _sourceFieldId, value); }
         private int _destFieldId;
-        public int DestFieldId { get { return _destFieldId; } set { _destFieldId = value; OnPropertyChanged(nameof(DestFieldId)); } }
+        public int DestFieldId { get => _destFieldId; set => Set(ref _destFieldId, value); }
     }
 }

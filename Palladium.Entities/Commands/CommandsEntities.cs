@@ -30,6 +30,6 @@ namespace Palladium.Entities.Commands
     public partial class TestObjectEntity : BaseEntity
     {
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
     }
 }

@@ -30,8 +30,8 @@ namespace Palladium.Entities.CommonAccessTools
     public partial class ErrorExceptionEntity : BaseEntity
     {
         private string _resolveMessage;
-        public string ResolveMessage { get { return _resolveMessage; } set { _resolveMessage = value; OnPropertyChanged(nameof(ResolveMessage)); } }
+        public string ResolveMessage { get => _resolveMessage; set => Set(ref _resolveMessage, value); }
         private string _message;
-        public string Message { get { return _message; } set { _message = value; OnPropertyChanged(nameof(Message)); } }
+        public string Message { get => _message; set => Set(ref _message, value); }
     }
 }

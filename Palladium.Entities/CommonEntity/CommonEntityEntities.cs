@@ -30,55 +30,55 @@ namespace Palladium.Entities.CommonEntity
     public partial class CalcDeliveryCostHelperEntity : BaseEntity
     {
         private string _selectedDeliveryMethod;
-        public string SelectedDeliveryMethod { get { return _selectedDeliveryMethod; } set { _selectedDeliveryMethod = value; OnPropertyChanged(nameof(SelectedDeliveryMethod)); } }
+        public string SelectedDeliveryMethod { get => _selectedDeliveryMethod; set => Set(ref _selectedDeliveryMethod, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _locationName;
-        public string LocationName { get { return _locationName; } set { _locationName = value; OnPropertyChanged(nameof(LocationName)); } }
+        public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
         private decimal _weight;
-        public decimal Weight { get { return _weight; } set { _weight = value; OnPropertyChanged(nameof(Weight)); } }
+        public decimal Weight { get => _weight; set => Set(ref _weight, value); }
         private decimal _volumetric;
-        public decimal Volumetric { get { return _volumetric; } set { _volumetric = value; OnPropertyChanged(nameof(Volumetric)); } }
+        public decimal Volumetric { get => _volumetric; set => Set(ref _volumetric, value); }
         private ObservableCollection<DeliveryCostsEntity> _deliveryCostList;
-        public ObservableCollection<DeliveryCostsEntity> DeliveryCostList { get { return _deliveryCostList; } set { _deliveryCostList = value; OnPropertyChanged(nameof(DeliveryCostList)); } }
+        public ObservableCollection<DeliveryCostsEntity> DeliveryCostList { get => _deliveryCostList; set => Set(ref _deliveryCostList, value); }
         private string _salesEntities;
-        public string SalesEntities { get { return _salesEntities; } set { _salesEntities = value; OnPropertyChanged(nameof(SalesEntities)); } }
+        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private string _freehandEntities;
-        public string FreehandEntities { get { return _freehandEntities; } set { _freehandEntities = value; OnPropertyChanged(nameof(FreehandEntities)); } }
+        public string FreehandEntities { get => _freehandEntities; set => Set(ref _freehandEntities, value); }
         private string _customerExemptions;
-        public string CustomerExemptions { get { return _customerExemptions; } set { _customerExemptions = value; OnPropertyChanged(nameof(CustomerExemptions)); } }
+        public string CustomerExemptions { get => _customerExemptions; set => Set(ref _customerExemptions, value); }
     }
 
     public partial class ContractPriceEntity : BaseEntity
     {
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _valueFrom;
-        public string ValueFrom { get { return _valueFrom; } set { _valueFrom = value; OnPropertyChanged(nameof(ValueFrom)); } }
+        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
         private string _valueTo;
-        public string ValueTo { get { return _valueTo; } set { _valueTo = value; OnPropertyChanged(nameof(ValueTo)); } }
+        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _specialValue;
-        public decimal SpecialValue { get { return _specialValue; } set { _specialValue = value; OnPropertyChanged(nameof(SpecialValue)); } }
+        public decimal SpecialValue { get => _specialValue; set => Set(ref _specialValue, value); }
         private decimal _applyTax;
-        public decimal ApplyTax { get { return _applyTax; } set { _applyTax = value; OnPropertyChanged(nameof(ApplyTax)); } }
+        public decimal ApplyTax { get => _applyTax; set => Set(ref _applyTax, value); }
     }
 
     public partial class DeliveryCostHelperEntity : BaseEntity
     {
         private decimal _delCostValue;
-        public decimal DelCostValue { get { return _delCostValue; } set { _delCostValue = value; OnPropertyChanged(nameof(DelCostValue)); } }
+        public decimal DelCostValue { get => _delCostValue; set => Set(ref _delCostValue, value); }
         private decimal _delCostVat;
-        public decimal DelCostVat { get { return _delCostVat; } set { _delCostVat = value; OnPropertyChanged(nameof(DelCostVat)); } }
+        public decimal DelCostVat { get => _delCostVat; set => Set(ref _delCostVat, value); }
     }
 
     public partial class DepreciationMethodYearEntity : BaseEntity
     {
         private decimal _percentage;
-        public decimal Percentage { get { return _percentage; } set { _percentage = value; OnPropertyChanged(nameof(Percentage)); } }
+        public decimal Percentage { get => _percentage; set => Set(ref _percentage, value); }
         private int _yearNumber;
-        public int YearNumber { get { return _yearNumber; } set { _yearNumber = value; OnPropertyChanged(nameof(YearNumber)); } }
+        public int YearNumber { get => _yearNumber; set => Set(ref _yearNumber, value); }
         private string _code;
-        public string Code { get { return _code; } set { _code = value; OnPropertyChanged(nameof(Code)); } }
+        public string Code { get => _code; set => Set(ref _code, value); }
     }
 
     public partial class DocNumberHelperEntity : BaseEntity
@@ -88,15 +88,15 @@ namespace Palladium.Entities.CommonEntity
     public partial class DocumentViewEntity : BaseEntity
     {
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private int _payId;
-        public int PayId { get { return _payId; } set { _payId = value; OnPropertyChanged(nameof(PayId)); } }
+        public int PayId { get => _payId; set => Set(ref _payId, value); }
         private string _amountFormatted;
-        public string AmountFormatted { get { return _amountFormatted; } set { _amountFormatted = value; OnPropertyChanged(nameof(AmountFormatted)); } }
+        public string AmountFormatted { get => _amountFormatted; set => Set(ref _amountFormatted, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
     }
 
     public partial class EFDInvoiceEntity : BaseEntity
@@ -106,163 +106,163 @@ namespace Palladium.Entities.CommonEntity
     public partial class EFDRegisterSettingsEntity : BaseEntity
     {
         private bool _isZambiaCustomerVATRequired;
-        public bool IsZambiaCustomerVATRequired { get { return _isZambiaCustomerVATRequired; } set { _isZambiaCustomerVATRequired = value; OnPropertyChanged(nameof(IsZambiaCustomerVATRequired)); } }
+        public bool IsZambiaCustomerVATRequired { get => _isZambiaCustomerVATRequired; set => Set(ref _isZambiaCustomerVATRequired, value); }
         private decimal _zambiaCustomerVATLength;
-        public decimal ZambiaCustomerVATLength { get { return _zambiaCustomerVATLength; } set { _zambiaCustomerVATLength = value; OnPropertyChanged(nameof(ZambiaCustomerVATLength)); } }
+        public decimal ZambiaCustomerVATLength { get => _zambiaCustomerVATLength; set => Set(ref _zambiaCustomerVATLength, value); }
     }
 
     public partial class EFTTransactionDetailsEntity : BaseEntity
     {
         private string _invoiceDocID;
-        public string InvoiceDocID { get { return _invoiceDocID; } set { _invoiceDocID = value; OnPropertyChanged(nameof(InvoiceDocID)); } }
+        public string InvoiceDocID { get => _invoiceDocID; set => Set(ref _invoiceDocID, value); }
         private string _eFTType;
-        public string EFTType { get { return _eFTType; } set { _eFTType = value; OnPropertyChanged(nameof(EFTType)); } }
+        public string EFTType { get => _eFTType; set => Set(ref _eFTType, value); }
         private int _moduleType;
-        public int ModuleType { get { return _moduleType; } set { _moduleType = value; OnPropertyChanged(nameof(ModuleType)); } }
+        public int ModuleType { get => _moduleType; set => Set(ref _moduleType, value); }
         private string _requestData;
-        public string RequestData { get { return _requestData; } set { _requestData = value; OnPropertyChanged(nameof(RequestData)); } }
+        public string RequestData { get => _requestData; set => Set(ref _requestData, value); }
         private string _responseData;
-        public string ResponseData { get { return _responseData; } set { _responseData = value; OnPropertyChanged(nameof(ResponseData)); } }
+        public string ResponseData { get => _responseData; set => Set(ref _responseData, value); }
     }
 
     public partial class ESDUserMappingEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _pOSSerialNumber;
-        public string POSSerialNumber { get { return _pOSSerialNumber; } set { _pOSSerialNumber = value; OnPropertyChanged(nameof(POSSerialNumber)); } }
+        public string POSSerialNumber { get => _pOSSerialNumber; set => Set(ref _pOSSerialNumber, value); }
         private int _mappingID;
-        public int MappingID { get { return _mappingID; } set { _mappingID = value; OnPropertyChanged(nameof(MappingID)); } }
+        public int MappingID { get => _mappingID; set => Set(ref _mappingID, value); }
         private int _settingID;
-        public int SettingID { get { return _settingID; } set { _settingID = value; OnPropertyChanged(nameof(SettingID)); } }
+        public int SettingID { get => _settingID; set => Set(ref _settingID, value); }
     }
 
     public partial class GetStatusRequestEntity : BaseEntity
     {
         private string _posModel;
-        public string PosModel { get { return _posModel; } set { _posModel = value; OnPropertyChanged(nameof(PosModel)); } }
+        public string PosModel { get => _posModel; set => Set(ref _posModel, value); }
         private string _posSerialNumber;
-        public string PosSerialNumber { get { return _posSerialNumber; } set { _posSerialNumber = value; OnPropertyChanged(nameof(PosSerialNumber)); } }
+        public string PosSerialNumber { get => _posSerialNumber; set => Set(ref _posSerialNumber, value); }
         private string _posSoftVersion;
-        public string PosSoftVersion { get { return _posSoftVersion; } set { _posSoftVersion = value; OnPropertyChanged(nameof(PosSoftVersion)); } }
+        public string PosSoftVersion { get => _posSoftVersion; set => Set(ref _posSoftVersion, value); }
         private string _posVendor;
-        public string PosVendor { get { return _posVendor; } set { _posVendor = value; OnPropertyChanged(nameof(PosVendor)); } }
+        public string PosVendor { get => _posVendor; set => Set(ref _posVendor, value); }
     }
 
     public partial class GetStatusResponseEntity : BaseEntity
     {
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _errorCode;
-        public string ErrorCode { get { return _errorCode; } set { _errorCode = value; OnPropertyChanged(nameof(ErrorCode)); } }
+        public string ErrorCode { get => _errorCode; set => Set(ref _errorCode, value); }
     }
 
     public partial class IBRunEntity : BaseEntity
     {
         private bool _isHPInterestItem;
-        public bool IsHPInterestItem { get { return _isHPInterestItem; } set { _isHPInterestItem = value; OnPropertyChanged(nameof(IsHPInterestItem)); } }
+        public bool IsHPInterestItem { get => _isHPInterestItem; set => Set(ref _isHPInterestItem, value); }
         private bool _isHPChecked;
-        public bool IsHPChecked { get { return _isHPChecked; } set { _isHPChecked = value; OnPropertyChanged(nameof(IsHPChecked)); } }
+        public bool IsHPChecked { get => _isHPChecked; set => Set(ref _isHPChecked, value); }
         private bool _isPLCompoundedInterest;
-        public bool IsPLCompoundedInterest { get { return _isPLCompoundedInterest; } set { _isPLCompoundedInterest = value; OnPropertyChanged(nameof(IsPLCompoundedInterest)); } }
+        public bool IsPLCompoundedInterest { get => _isPLCompoundedInterest; set => Set(ref _isPLCompoundedInterest, value); }
         private DateTime _asAt;
-        public DateTime AsAt { get { return _asAt; } set { _asAt = value; OnPropertyChanged(nameof(AsAt)); } }
+        public DateTime AsAt { get => _asAt; set => Set(ref _asAt, value); }
         private DateTime _asAt2;
-        public DateTime AsAt2 { get { return _asAt2; } set { _asAt2 = value; OnPropertyChanged(nameof(AsAt2)); } }
+        public DateTime AsAt2 { get => _asAt2; set => Set(ref _asAt2, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _docNum;
-        public string DocNum { get { return _docNum; } set { _docNum = value; OnPropertyChanged(nameof(DocNum)); } }
+        public string DocNum { get => _docNum; set => Set(ref _docNum, value); }
     }
 
     public partial class IntBillTrackingDTEntity : BaseEntity
     {
         private decimal _intAmtExcl;
-        public decimal IntAmtExcl { get { return _intAmtExcl; } set { _intAmtExcl = value; OnPropertyChanged(nameof(IntAmtExcl)); } }
+        public decimal IntAmtExcl { get => _intAmtExcl; set => Set(ref _intAmtExcl, value); }
         private decimal _intAmtTax;
-        public decimal IntAmtTax { get { return _intAmtTax; } set { _intAmtTax = value; OnPropertyChanged(nameof(IntAmtTax)); } }
+        public decimal IntAmtTax { get => _intAmtTax; set => Set(ref _intAmtTax, value); }
         private decimal _intAmtIncl;
-        public decimal IntAmtIncl { get { return _intAmtIncl; } set { _intAmtIncl = value; OnPropertyChanged(nameof(IntAmtIncl)); } }
+        public decimal IntAmtIncl { get => _intAmtIncl; set => Set(ref _intAmtIncl, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private DateTime _intFromDate;
-        public DateTime IntFromDate { get { return _intFromDate; } set { _intFromDate = value; OnPropertyChanged(nameof(IntFromDate)); } }
+        public DateTime IntFromDate { get => _intFromDate; set => Set(ref _intFromDate, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private decimal _docAmount;
-        public decimal DocAmount { get { return _docAmount; } set { _docAmount = value; OnPropertyChanged(nameof(DocAmount)); } }
+        public decimal DocAmount { get => _docAmount; set => Set(ref _docAmount, value); }
         private string _intDays;
-        public string IntDays { get { return _intDays; } set { _intDays = value; OnPropertyChanged(nameof(IntDays)); } }
+        public string IntDays { get => _intDays; set => Set(ref _intDays, value); }
         private DateTime _runDate;
-        public DateTime RunDate { get { return _runDate; } set { _runDate = value; OnPropertyChanged(nameof(RunDate)); } }
+        public DateTime RunDate { get => _runDate; set => Set(ref _runDate, value); }
     }
 
     public partial class IntBillTrackingEntity : BaseEntity
     {
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _custom;
-        public bool Custom { get { return _custom; } set { _custom = value; OnPropertyChanged(nameof(Custom)); } }
+        public bool Custom { get => _custom; set => Set(ref _custom, value); }
         private int _intBillTrackID;
-        public int IntBillTrackID { get { return _intBillTrackID; } set { _intBillTrackID = value; OnPropertyChanged(nameof(IntBillTrackID)); } }
+        public int IntBillTrackID { get => _intBillTrackID; set => Set(ref _intBillTrackID, value); }
         private DateTime? _systemDate;
-        public DateTime? SystemDate { get { return _systemDate; } set { _systemDate = value; OnPropertyChanged(nameof(SystemDate)); } }
+        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private DateTime _intFromDate;
-        public DateTime IntFromDate { get { return _intFromDate; } set { _intFromDate = value; OnPropertyChanged(nameof(IntFromDate)); } }
+        public DateTime IntFromDate { get => _intFromDate; set => Set(ref _intFromDate, value); }
         private DateTime _intRunDate;
-        public DateTime IntRunDate { get { return _intRunDate; } set { _intRunDate = value; OnPropertyChanged(nameof(IntRunDate)); } }
+        public DateTime IntRunDate { get => _intRunDate; set => Set(ref _intRunDate, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private decimal _intRate;
-        public decimal IntRate { get { return _intRate; } set { _intRate = value; OnPropertyChanged(nameof(IntRate)); } }
+        public decimal IntRate { get => _intRate; set => Set(ref _intRate, value); }
         private bool _invDueDate;
-        public bool InvDueDate { get { return _invDueDate; } set { _invDueDate = value; OnPropertyChanged(nameof(InvDueDate)); } }
+        public bool InvDueDate { get => _invDueDate; set => Set(ref _invDueDate, value); }
         private bool _compoundedInt;
-        public bool CompoundedInt { get { return _compoundedInt; } set { _compoundedInt = value; OnPropertyChanged(nameof(CompoundedInt)); } }
+        public bool CompoundedInt { get => _compoundedInt; set => Set(ref _compoundedInt, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private bool _isPrinted;
-        public bool IsPrinted { get { return _isPrinted; } set { _isPrinted = value; OnPropertyChanged(nameof(IsPrinted)); } }
+        public bool IsPrinted { get => _isPrinted; set => Set(ref _isPrinted, value); }
         private bool _isEmailed;
-        public bool IsEmailed { get { return _isEmailed; } set { _isEmailed = value; OnPropertyChanged(nameof(IsEmailed)); } }
+        public bool IsEmailed { get => _isEmailed; set => Set(ref _isEmailed, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private decimal _intSubTotal;
-        public decimal IntSubTotal { get { return _intSubTotal; } set { _intSubTotal = value; OnPropertyChanged(nameof(IntSubTotal)); } }
+        public decimal IntSubTotal { get => _intSubTotal; set => Set(ref _intSubTotal, value); }
         private decimal _intVAT;
-        public decimal IntVAT { get { return _intVAT; } set { _intVAT = value; OnPropertyChanged(nameof(IntVAT)); } }
+        public decimal IntVAT { get => _intVAT; set => Set(ref _intVAT, value); }
         private decimal _intTotal;
-        public decimal IntTotal { get { return _intTotal; } set { _intTotal = value; OnPropertyChanged(nameof(IntTotal)); } }
+        public decimal IntTotal { get => _intTotal; set => Set(ref _intTotal, value); }
         private string _intBillTrackingDTEntityList;
-        public string IntBillTrackingDTEntityList { get { return _intBillTrackingDTEntityList; } set { _intBillTrackingDTEntityList = value; OnPropertyChanged(nameof(IntBillTrackingDTEntityList)); } }
+        public string IntBillTrackingDTEntityList { get => _intBillTrackingDTEntityList; set => Set(ref _intBillTrackingDTEntityList, value); }
     }
 
     public partial class InterestItemEntity : BaseEntity
     {
         private DateTime _interestDate;
-        public DateTime InterestDate { get { return _interestDate; } set { _interestDate = value; OnPropertyChanged(nameof(InterestDate)); } }
+        public DateTime InterestDate { get => _interestDate; set => Set(ref _interestDate, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _interestAmount;
-        public decimal InterestAmount { get { return _interestAmount; } set { _interestAmount = value; OnPropertyChanged(nameof(InterestAmount)); } }
+        public decimal InterestAmount { get => _interestAmount; set => Set(ref _interestAmount, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private decimal _interestAmtIncl;
-        public decimal InterestAmtIncl { get { return _interestAmtIncl; } set { _interestAmtIncl = value; OnPropertyChanged(nameof(InterestAmtIncl)); } }
+        public decimal InterestAmtIncl { get => _interestAmtIncl; set => Set(ref _interestAmtIncl, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private int _interestDays;
-        public int InterestDays { get { return _interestDays; } set { _interestDays = value; OnPropertyChanged(nameof(InterestDays)); } }
+        public int InterestDays { get => _interestDays; set => Set(ref _interestDays, value); }
         private decimal _interestVAT;
-        public decimal InterestVAT { get { return _interestVAT; } set { _interestVAT = value; OnPropertyChanged(nameof(InterestVAT)); } }
+        public decimal InterestVAT { get => _interestVAT; set => Set(ref _interestVAT, value); }
     }
 
     public partial class InvAlternateEntity : BaseEntity
@@ -272,33 +272,33 @@ namespace Palladium.Entities.CommonEntity
     public partial class InvItemTaxEntity : BaseEntity
     {
         private decimal _minTaxAmount;
-        public decimal MinTaxAmount { get { return _minTaxAmount; } set { _minTaxAmount = value; OnPropertyChanged(nameof(MinTaxAmount)); } }
+        public decimal MinTaxAmount { get => _minTaxAmount; set => Set(ref _minTaxAmount, value); }
         private string _affectedTaxCodes;
-        public string AffectedTaxCodes { get { return _affectedTaxCodes; } set { _affectedTaxCodes = value; OnPropertyChanged(nameof(AffectedTaxCodes)); } }
+        public string AffectedTaxCodes { get => _affectedTaxCodes; set => Set(ref _affectedTaxCodes, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _isUseMTV;
-        public bool IsUseMTV { get { return _isUseMTV; } set { _isUseMTV = value; OnPropertyChanged(nameof(IsUseMTV)); } }
+        public bool IsUseMTV { get => _isUseMTV; set => Set(ref _isUseMTV, value); }
         private bool _isOverrideTax;
-        public bool IsOverrideTax { get { return _isOverrideTax; } set { _isOverrideTax = value; OnPropertyChanged(nameof(IsOverrideTax)); } }
+        public bool IsOverrideTax { get => _isOverrideTax; set => Set(ref _isOverrideTax, value); }
         private string _overridingTaxCode;
-        public string OverridingTaxCode { get { return _overridingTaxCode; } set { _overridingTaxCode = value; OnPropertyChanged(nameof(OverridingTaxCode)); } }
+        public string OverridingTaxCode { get => _overridingTaxCode; set => Set(ref _overridingTaxCode, value); }
     }
 
     public partial class KenyaSendCustomerResponseEntity : BaseEntity
     {
         private string _resultCd;
-        public string resultCd { get { return _resultCd; } set { _resultCd = value; OnPropertyChanged(nameof(resultCd)); } }
+        public string resultCd { get => _resultCd; set => Set(ref _resultCd, value); }
         private string _resultMsg;
-        public string resultMsg { get { return _resultMsg; } set { _resultMsg = value; OnPropertyChanged(nameof(resultMsg)); } }
+        public string resultMsg { get => _resultMsg; set => Set(ref _resultMsg, value); }
     }
 
     public partial class LatitudeLongitudeEntity : BaseEntity
     {
         private double _latitude;
-        public double Latitude { get { return _latitude; } set { _latitude = value; OnPropertyChanged(nameof(Latitude)); } }
+        public double Latitude { get => _latitude; set => Set(ref _latitude, value); }
         private double _longitude;
-        public double Longitude { get { return _longitude; } set { _longitude = value; OnPropertyChanged(nameof(Longitude)); } }
+        public double Longitude { get => _longitude; set => Set(ref _longitude, value); }
     }
 
     public partial class MGARedeemResponseEntity : BaseEntity
@@ -320,156 +320,156 @@ namespace Palladium.Entities.CommonEntity
     public partial class SalesInventoryEntity : BaseEntity
     {
         private decimal _selling;
-        public decimal Selling { get { return _selling; } set { _selling = value; OnPropertyChanged(nameof(Selling)); } }
+        public decimal Selling { get => _selling; set => Set(ref _selling, value); }
         private bool _showZeroSellingPrice;
-        public bool ShowZeroSellingPrice { get { return _showZeroSellingPrice; } set { _showZeroSellingPrice = value; OnPropertyChanged(nameof(ShowZeroSellingPrice)); } }
+        public bool ShowZeroSellingPrice { get => _showZeroSellingPrice; set => Set(ref _showZeroSellingPrice, value); }
         private decimal _sumAvailable;
-        public decimal SumAvailable { get { return _sumAvailable; } set { _sumAvailable = value; OnPropertyChanged(nameof(SumAvailable)); } }
+        public decimal SumAvailable { get => _sumAvailable; set => Set(ref _sumAvailable, value); }
     }
 
     public partial class ToDoEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private DateTime _dueDate;
-        public DateTime DueDate { get { return _dueDate; } set { _dueDate = value; OnPropertyChanged(nameof(DueDate)); } }
+        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private string _enteredUser;
-        public string EnteredUser { get { return _enteredUser; } set { _enteredUser = value; OnPropertyChanged(nameof(EnteredUser)); } }
+        public string EnteredUser { get => _enteredUser; set => Set(ref _enteredUser, value); }
         private string _assignedUser;
-        public string AssignedUser { get { return _assignedUser; } set { _assignedUser = value; OnPropertyChanged(nameof(AssignedUser)); } }
+        public string AssignedUser { get => _assignedUser; set => Set(ref _assignedUser, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private string _title;
-        public string Title { get { return _title; } set { _title = value; OnPropertyChanged(nameof(Title)); } }
+        public string Title { get => _title; set => Set(ref _title, value); }
         private string _body;
-        public string Body { get { return _body; } set { _body = value; OnPropertyChanged(nameof(Body)); } }
+        public string Body { get => _body; set => Set(ref _body, value); }
     }
 
     public partial class TradeDiscountsEntity : BaseEntity
     {
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private bool _applyDisc;
-        public bool ApplyDisc { get { return _applyDisc; } set { _applyDisc = value; OnPropertyChanged(nameof(ApplyDisc)); } }
+        public bool ApplyDisc { get => _applyDisc; set => Set(ref _applyDisc, value); }
         private string _valueFrom;
-        public string ValueFrom { get { return _valueFrom; } set { _valueFrom = value; OnPropertyChanged(nameof(ValueFrom)); } }
+        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
         private string _valueTo;
-        public string ValueTo { get { return _valueTo; } set { _valueTo = value; OnPropertyChanged(nameof(ValueTo)); } }
+        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _discPerc;
-        public decimal DiscPerc { get { return _discPerc; } set { _discPerc = value; OnPropertyChanged(nameof(DiscPerc)); } }
+        public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
 
     public partial class UgandaEFRISReturnEntity : BaseEntity
     {
         private bool _isSuccess;
-        public bool IsSuccess { get { return _isSuccess; } set { _isSuccess = value; OnPropertyChanged(nameof(IsSuccess)); } }
+        public bool IsSuccess { get => _isSuccess; set => Set(ref _isSuccess, value); }
         private string _errorMessage;
-        public string ErrorMessage { get { return _errorMessage; } set { _errorMessage = value; OnPropertyChanged(nameof(ErrorMessage)); } }
+        public string ErrorMessage { get => _errorMessage; set => Set(ref _errorMessage, value); }
     }
 
     public partial class UgandaEFRISTransactionHelperEntity : BaseEntity
     {
         private string _interfaceCode;
-        public string interfaceCode { get { return _interfaceCode; } set { _interfaceCode = value; OnPropertyChanged(nameof(interfaceCode)); } }
+        public string interfaceCode { get => _interfaceCode; set => Set(ref _interfaceCode, value); }
         private string _selectedInvoiceKind;
-        public string selectedInvoiceKind { get { return _selectedInvoiceKind; } set { _selectedInvoiceKind = value; OnPropertyChanged(nameof(selectedInvoiceKind)); } }
+        public string selectedInvoiceKind { get => _selectedInvoiceKind; set => Set(ref _selectedInvoiceKind, value); }
         private long _invoiceRowAllowed;
-        public long invoiceRowAllowed { get { return _invoiceRowAllowed; } set { _invoiceRowAllowed = value; OnPropertyChanged(nameof(invoiceRowAllowed)); } }
+        public long invoiceRowAllowed { get => _invoiceRowAllowed; set => Set(ref _invoiceRowAllowed, value); }
         private string _ipAddress;
-        public string ipAddress { get { return _ipAddress; } set { _ipAddress = value; OnPropertyChanged(nameof(ipAddress)); } }
+        public string ipAddress { get => _ipAddress; set => Set(ref _ipAddress, value); }
         private string _tin;
-        public string tin { get { return _tin; } set { _tin = value; OnPropertyChanged(nameof(tin)); } }
+        public string tin { get => _tin; set => Set(ref _tin, value); }
         private string _legalName;
-        public string legalName { get { return _legalName; } set { _legalName = value; OnPropertyChanged(nameof(legalName)); } }
+        public string legalName { get => _legalName; set => Set(ref _legalName, value); }
         private string _emailAddress;
-        public string emailAddress { get { return _emailAddress; } set { _emailAddress = value; OnPropertyChanged(nameof(emailAddress)); } }
+        public string emailAddress { get => _emailAddress; set => Set(ref _emailAddress, value); }
         private string _mobilePhone;
-        public string mobilePhone { get { return _mobilePhone; } set { _mobilePhone = value; OnPropertyChanged(nameof(mobilePhone)); } }
+        public string mobilePhone { get => _mobilePhone; set => Set(ref _mobilePhone, value); }
         private string _linePhone;
-        public string linePhone { get { return _linePhone; } set { _linePhone = value; OnPropertyChanged(nameof(linePhone)); } }
+        public string linePhone { get => _linePhone; set => Set(ref _linePhone, value); }
         private string _branchId;
-        public string branchId { get { return _branchId; } set { _branchId = value; OnPropertyChanged(nameof(branchId)); } }
+        public string branchId { get => _branchId; set => Set(ref _branchId, value); }
         private string _businessName;
-        public string businessName { get { return _businessName; } set { _businessName = value; OnPropertyChanged(nameof(businessName)); } }
+        public string businessName { get => _businessName; set => Set(ref _businessName, value); }
         private string _address;
-        public string address { get { return _address; } set { _address = value; OnPropertyChanged(nameof(address)); } }
+        public string address { get => _address; set => Set(ref _address, value); }
         private string _deviceNo;
-        public string deviceNo { get { return _deviceNo; } set { _deviceNo = value; OnPropertyChanged(nameof(deviceNo)); } }
+        public string deviceNo { get => _deviceNo; set => Set(ref _deviceNo, value); }
         private string _placeOfBusiness;
-        public string placeOfBusiness { get { return _placeOfBusiness; } set { _placeOfBusiness = value; OnPropertyChanged(nameof(placeOfBusiness)); } }
+        public string placeOfBusiness { get => _placeOfBusiness; set => Set(ref _placeOfBusiness, value); }
         private string _invoiceKind;
-        public string invoiceKind { get { return _invoiceKind; } set { _invoiceKind = value; OnPropertyChanged(nameof(invoiceKind)); } }
+        public string invoiceKind { get => _invoiceKind; set => Set(ref _invoiceKind, value); }
     }
 
     public partial class ZambiaCountryTransactionHelperEntity : BaseEntity
     {
         private EFDInvoiceEntity _eFDInvoiceData;
-        public EFDInvoiceEntity EFDInvoiceData { get { return _eFDInvoiceData; } set { _eFDInvoiceData = value; OnPropertyChanged(nameof(EFDInvoiceData)); } }
+        public EFDInvoiceEntity EFDInvoiceData { get => _eFDInvoiceData; set => Set(ref _eFDInvoiceData, value); }
         private TenderTypesEntity _selectedTenderType;
-        public TenderTypesEntity SelectedTenderType { get { return _selectedTenderType; } set { _selectedTenderType = value; OnPropertyChanged(nameof(SelectedTenderType)); } }
+        public TenderTypesEntity SelectedTenderType { get => _selectedTenderType; set => Set(ref _selectedTenderType, value); }
         private string _salesEntities;
-        public string SalesEntities { get { return _salesEntities; } set { _salesEntities = value; OnPropertyChanged(nameof(SalesEntities)); } }
+        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
         private bool _isForeignCustomer;
-        public bool IsForeignCustomer { get { return _isForeignCustomer; } set { _isForeignCustomer = value; OnPropertyChanged(nameof(IsForeignCustomer)); } }
+        public bool IsForeignCustomer { get => _isForeignCustomer; set => Set(ref _isForeignCustomer, value); }
         private decimal _discountPerc;
-        public decimal DiscountPerc { get { return _discountPerc; } set { _discountPerc = value; OnPropertyChanged(nameof(DiscountPerc)); } }
+        public decimal DiscountPerc { get => _discountPerc; set => Set(ref _discountPerc, value); }
         private bool _isInvoiceChecked;
-        public bool IsInvoiceChecked { get { return _isInvoiceChecked; } set { _isInvoiceChecked = value; OnPropertyChanged(nameof(IsInvoiceChecked)); } }
+        public bool IsInvoiceChecked { get => _isInvoiceChecked; set => Set(ref _isInvoiceChecked, value); }
         private decimal _grandTotal;
-        public decimal GrandTotal { get { return _grandTotal; } set { _grandTotal = value; OnPropertyChanged(nameof(GrandTotal)); } }
+        public decimal GrandTotal { get => _grandTotal; set => Set(ref _grandTotal, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private bool _isOrderNumberRequired;
-        public bool IsOrderNumberRequired { get { return _isOrderNumberRequired; } set { _isOrderNumberRequired = value; OnPropertyChanged(nameof(IsOrderNumberRequired)); } }
+        public bool IsOrderNumberRequired { get => _isOrderNumberRequired; set => Set(ref _isOrderNumberRequired, value); }
         private string _lPO;
-        public string LPO { get { return _lPO; } set { _lPO = value; OnPropertyChanged(nameof(LPO)); } }
+        public string LPO { get => _lPO; set => Set(ref _lPO, value); }
         private string _vATNo;
-        public string VATNo { get { return _vATNo; } set { _vATNo = value; OnPropertyChanged(nameof(VATNo)); } }
+        public string VATNo { get => _vATNo; set => Set(ref _vATNo, value); }
         private string _returnsInvoiceNo;
-        public string ReturnsInvoiceNo { get { return _returnsInvoiceNo; } set { _returnsInvoiceNo = value; OnPropertyChanged(nameof(ReturnsInvoiceNo)); } }
+        public string ReturnsInvoiceNo { get => _returnsInvoiceNo; set => Set(ref _returnsInvoiceNo, value); }
         private string _cNReason;
-        public string CNReason { get { return _cNReason; } set { _cNReason = value; OnPropertyChanged(nameof(CNReason)); } }
+        public string CNReason { get => _cNReason; set => Set(ref _cNReason, value); }
         private string _retrieveCustomerSetting;
-        public string RetrieveCustomerSetting { get { return _retrieveCustomerSetting; } set { _retrieveCustomerSetting = value; OnPropertyChanged(nameof(RetrieveCustomerSetting)); } }
+        public string RetrieveCustomerSetting { get => _retrieveCustomerSetting; set => Set(ref _retrieveCustomerSetting, value); }
         private string _currencyType;
-        public string CurrencyType { get { return _currencyType; } set { _currencyType = value; OnPropertyChanged(nameof(CurrencyType)); } }
+        public string CurrencyType { get => _currencyType; set => Set(ref _currencyType, value); }
         private decimal _conversionRate;
-        public decimal ConversionRate { get { return _conversionRate; } set { _conversionRate = value; OnPropertyChanged(nameof(ConversionRate)); } }
+        public decimal ConversionRate { get => _conversionRate; set => Set(ref _conversionRate, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _posDrawer;
-        public string posDrawer { get { return _posDrawer; } set { _posDrawer = value; OnPropertyChanged(nameof(posDrawer)); } }
+        public string posDrawer { get => _posDrawer; set => Set(ref _posDrawer, value); }
         private bool _isWorkShop;
-        public bool IsWorkShop { get { return _isWorkShop; } set { _isWorkShop = value; OnPropertyChanged(nameof(IsWorkShop)); } }
+        public bool IsWorkShop { get => _isWorkShop; set => Set(ref _isWorkShop, value); }
         private string _cashier;
-        public string Cashier { get { return _cashier; } set { _cashier = value; OnPropertyChanged(nameof(Cashier)); } }
+        public string Cashier { get => _cashier; set => Set(ref _cashier, value); }
         private string _customerPaymentMode;
-        public string CustomerPaymentMode { get { return _customerPaymentMode; } set { _customerPaymentMode = value; OnPropertyChanged(nameof(CustomerPaymentMode)); } }
+        public string CustomerPaymentMode { get => _customerPaymentMode; set => Set(ref _customerPaymentMode, value); }
         private bool _isCashMode;
-        public bool IsCashMode { get { return _isCashMode; } set { _isCashMode = value; OnPropertyChanged(nameof(IsCashMode)); } }
+        public bool IsCashMode { get => _isCashMode; set => Set(ref _isCashMode, value); }
         private bool _isPOS;
-        public bool IsPOS { get { return _isPOS; } set { _isPOS = value; OnPropertyChanged(nameof(IsPOS)); } }
+        public bool IsPOS { get => _isPOS; set => Set(ref _isPOS, value); }
     }
 
     public partial class ZambiaEFDRegisterConfigEntity : BaseEntity
     {
         private string _posSerialNumber;
-        public string PosSerialNumber { get { return _posSerialNumber; } set { _posSerialNumber = value; OnPropertyChanged(nameof(PosSerialNumber)); } }
+        public string PosSerialNumber { get => _posSerialNumber; set => Set(ref _posSerialNumber, value); }
         private string _iPAddress;
-        public string IPAddress { get { return _iPAddress; } set { _iPAddress = value; OnPropertyChanged(nameof(IPAddress)); } }
+        public string IPAddress { get => _iPAddress; set => Set(ref _iPAddress, value); }
         private string _posModel;
-        public string PosModel { get { return _posModel; } set { _posModel = value; OnPropertyChanged(nameof(PosModel)); } }
+        public string PosModel { get => _posModel; set => Set(ref _posModel, value); }
         private string _posSoftVersion;
-        public string PosSoftVersion { get { return _posSoftVersion; } set { _posSoftVersion = value; OnPropertyChanged(nameof(PosSoftVersion)); } }
+        public string PosSoftVersion { get => _posSoftVersion; set => Set(ref _posSoftVersion, value); }
         private string _posVendor;
-        public string PosVendor { get { return _posVendor; } set { _posVendor = value; OnPropertyChanged(nameof(PosVendor)); } }
+        public string PosVendor { get => _posVendor; set => Set(ref _posVendor, value); }
         private int _port;
-        public int Port { get { return _port; } set { _port = value; OnPropertyChanged(nameof(Port)); } }
+        public int Port { get => _port; set => Set(ref _port, value); }
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
     }
 }

@@ -30,183 +30,183 @@ namespace Palladium.Entities.ControlPanel
     public partial class AcctMultiBudgetImportExportEntity : BaseEntity
     {
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private string _budgetName;
-        public string BudgetName { get { return _budgetName; } set { _budgetName = value; OnPropertyChanged(nameof(BudgetName)); } }
+        public string BudgetName { get => _budgetName; set => Set(ref _budgetName, value); }
         private string _budgetDesc;
-        public string BudgetDesc { get { return _budgetDesc; } set { _budgetDesc = value; OnPropertyChanged(nameof(BudgetDesc)); } }
+        public string BudgetDesc { get => _budgetDesc; set => Set(ref _budgetDesc, value); }
         private string _loadSuccess;
-        public string LoadSuccess { get { return _loadSuccess; } set { _loadSuccess = value; OnPropertyChanged(nameof(LoadSuccess)); } }
+        public string LoadSuccess { get => _loadSuccess; set => Set(ref _loadSuccess, value); }
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
     }
 
     public partial class CashGuardSettingEntity : BaseEntity
     {
         private long _iD;
-        public long ID { get { return _iD; } set { _iD = value; OnPropertyChanged(nameof(ID)); } }
+        public long ID { get => _iD; set => Set(ref _iD, value); }
         private int _configType;
-        public int ConfigType { get { return _configType; } set { _configType = value; OnPropertyChanged(nameof(ConfigType)); } }
+        public int ConfigType { get => _configType; set => Set(ref _configType, value); }
         private string _iPAddress;
-        public string IPAddress { get { return _iPAddress; } set { _iPAddress = value; OnPropertyChanged(nameof(IPAddress)); } }
+        public string IPAddress { get => _iPAddress; set => Set(ref _iPAddress, value); }
         private int _portNumber;
-        public int PortNumber { get { return _portNumber; } set { _portNumber = value; OnPropertyChanged(nameof(PortNumber)); } }
+        public int PortNumber { get => _portNumber; set => Set(ref _portNumber, value); }
         private string _cOMPort;
-        public string COMPort { get { return _cOMPort; } set { _cOMPort = value; OnPropertyChanged(nameof(COMPort)); } }
+        public string COMPort { get => _cOMPort; set => Set(ref _cOMPort, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _updatedBy;
-        public string UpdatedBy { get { return _updatedBy; } set { _updatedBy = value; OnPropertyChanged(nameof(UpdatedBy)); } }
+        public string UpdatedBy { get => _updatedBy; set => Set(ref _updatedBy, value); }
         private string _createdBy;
-        public string CreatedBy { get { return _createdBy; } set { _createdBy = value; OnPropertyChanged(nameof(CreatedBy)); } }
+        public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private int _aPIType;
-        public int APIType { get { return _aPIType; } set { _aPIType = value; OnPropertyChanged(nameof(APIType)); } }
+        public int APIType { get => _aPIType; set => Set(ref _aPIType, value); }
     }
 
     public partial class DeptMultiBudgetImportExportEntity : BaseEntity
     {
         private string _gLNumber;
-        public string GLNumber { get { return _gLNumber; } set { _gLNumber = value; OnPropertyChanged(nameof(GLNumber)); } }
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _budgetName;
-        public string BudgetName { get { return _budgetName; } set { _budgetName = value; OnPropertyChanged(nameof(BudgetName)); } }
+        public string BudgetName { get => _budgetName; set => Set(ref _budgetName, value); }
         private string _budgetDesc;
-        public string BudgetDesc { get { return _budgetDesc; } set { _budgetDesc = value; OnPropertyChanged(nameof(BudgetDesc)); } }
+        public string BudgetDesc { get => _budgetDesc; set => Set(ref _budgetDesc, value); }
         private string _loadSuccess;
-        public string LoadSuccess { get { return _loadSuccess; } set { _loadSuccess = value; OnPropertyChanged(nameof(LoadSuccess)); } }
+        public string LoadSuccess { get => _loadSuccess; set => Set(ref _loadSuccess, value); }
         private decimal _period1;
-        public decimal Period1 { get { return _period1; } set { _period1 = value; OnPropertyChanged(nameof(Period1)); } }
+        public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
         private string _period2;
-        public string Period2 { get { return _period2; } set { _period2 = value; OnPropertyChanged(nameof(Period2)); } }
+        public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
-        public string Period3 { get { return _period3; } set { _period3 = value; OnPropertyChanged(nameof(Period3)); } }
+        public string Period3 { get => _period3; set => Set(ref _period3, value); }
         private string _period4;
-        public string Period4 { get { return _period4; } set { _period4 = value; OnPropertyChanged(nameof(Period4)); } }
+        public string Period4 { get => _period4; set => Set(ref _period4, value); }
         private string _period5;
-        public string Period5 { get { return _period5; } set { _period5 = value; OnPropertyChanged(nameof(Period5)); } }
+        public string Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
-        public decimal Period6 { get { return _period6; } set { _period6 = value; OnPropertyChanged(nameof(Period6)); } }
+        public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
-        public decimal Period7 { get { return _period7; } set { _period7 = value; OnPropertyChanged(nameof(Period7)); } }
+        public decimal Period7 { get => _period7; set => Set(ref _period7, value); }
         private decimal _period8;
-        public decimal Period8 { get { return _period8; } set { _period8 = value; OnPropertyChanged(nameof(Period8)); } }
+        public decimal Period8 { get => _period8; set => Set(ref _period8, value); }
         private decimal _period9;
-        public decimal Period9 { get { return _period9; } set { _period9 = value; OnPropertyChanged(nameof(Period9)); } }
+        public decimal Period9 { get => _period9; set => Set(ref _period9, value); }
         private decimal _period10;
-        public decimal Period10 { get { return _period10; } set { _period10 = value; OnPropertyChanged(nameof(Period10)); } }
+        public decimal Period10 { get => _period10; set => Set(ref _period10, value); }
         private decimal _period11;
-        public decimal Period11 { get { return _period11; } set { _period11 = value; OnPropertyChanged(nameof(Period11)); } }
+        public decimal Period11 { get => _period11; set => Set(ref _period11, value); }
         private decimal _period12;
-        public decimal Period12 { get { return _period12; } set { _period12 = value; OnPropertyChanged(nameof(Period12)); } }
+        public decimal Period12 { get => _period12; set => Set(ref _period12, value); }
     }
 
     public partial class FinancialYearCheckEntity : BaseEntity
     {
         private bool _isDateInBetween;
-        public bool IsDateInBetween { get { return _isDateInBetween; } set { _isDateInBetween = value; OnPropertyChanged(nameof(IsDateInBetween)); } }
+        public bool IsDateInBetween { get => _isDateInBetween; set => Set(ref _isDateInBetween, value); }
         private DateTime _yearStarts;
-        public DateTime YearStarts { get { return _yearStarts; } set { _yearStarts = value; OnPropertyChanged(nameof(YearStarts)); } }
+        public DateTime YearStarts { get => _yearStarts; set => Set(ref _yearStarts, value); }
         private DateTime? _perStartThis01;
-        public DateTime? PerStartThis01 { get { return _perStartThis01; } set { _perStartThis01 = value; OnPropertyChanged(nameof(PerStartThis01)); } }
+        public DateTime? PerStartThis01 { get => _perStartThis01; set => Set(ref _perStartThis01, value); }
         private DateTime _yearEnds;
-        public DateTime YearEnds { get { return _yearEnds; } set { _yearEnds = value; OnPropertyChanged(nameof(YearEnds)); } }
+        public DateTime YearEnds { get => _yearEnds; set => Set(ref _yearEnds, value); }
         private DateTime? _perEndThis12;
-        public DateTime? PerEndThis12 { get { return _perEndThis12; } set { _perEndThis12 = value; OnPropertyChanged(nameof(PerEndThis12)); } }
+        public DateTime? PerEndThis12 { get => _perEndThis12; set => Set(ref _perEndThis12, value); }
     }
 
     public partial class PastelConvDataImportEntity : BaseEntity
     {
         private string _transferNotDoneVisibility;
-        public string TransferNotDoneVisibility { get { return _transferNotDoneVisibility; } set { _transferNotDoneVisibility = value; OnPropertyChanged(nameof(TransferNotDoneVisibility)); } }
+        public string TransferNotDoneVisibility { get => _transferNotDoneVisibility; set => Set(ref _transferNotDoneVisibility, value); }
         private string _totalLineCount;
-        public string TotalLineCount { get { return _totalLineCount; } set { _totalLineCount = value; OnPropertyChanged(nameof(TotalLineCount)); } }
+        public string TotalLineCount { get => _totalLineCount; set => Set(ref _totalLineCount, value); }
     }
 
     public partial class PastelConvOpenItemsEntity : BaseEntity
     {
         private bool _openItemCust;
-        public bool OpenItemCust { get { return _openItemCust; } set { _openItemCust = value; OnPropertyChanged(nameof(OpenItemCust)); } }
+        public bool OpenItemCust { get => _openItemCust; set => Set(ref _openItemCust, value); }
         private bool _openItemVend;
-        public bool OpenItemVend { get { return _openItemVend; } set { _openItemVend = value; OnPropertyChanged(nameof(OpenItemVend)); } }
+        public bool OpenItemVend { get => _openItemVend; set => Set(ref _openItemVend, value); }
         private bool _invValues;
-        public bool InvValues { get { return _invValues; } set { _invValues = value; OnPropertyChanged(nameof(InvValues)); } }
+        public bool InvValues { get => _invValues; set => Set(ref _invValues, value); }
         private bool _openSO;
-        public bool OpenSO { get { return _openSO; } set { _openSO = value; OnPropertyChanged(nameof(OpenSO)); } }
+        public bool OpenSO { get => _openSO; set => Set(ref _openSO, value); }
         private bool _openPO;
-        public bool OpenPO { get { return _openPO; } set { _openPO = value; OnPropertyChanged(nameof(OpenPO)); } }
+        public bool OpenPO { get => _openPO; set => Set(ref _openPO, value); }
     }
 
     public partial class PastelConvStepsEntity : BaseEntity
     {
         private bool _vendorInvoices;
-        public bool VendorInvoices { get { return _vendorInvoices; } set { _vendorInvoices = value; OnPropertyChanged(nameof(VendorInvoices)); } }
+        public bool VendorInvoices { get => _vendorInvoices; set => Set(ref _vendorInvoices, value); }
         private bool _customerInvoices;
-        public bool CustomerInvoices { get { return _customerInvoices; } set { _customerInvoices = value; OnPropertyChanged(nameof(CustomerInvoices)); } }
+        public bool CustomerInvoices { get => _customerInvoices; set => Set(ref _customerInvoices, value); }
         private bool _customers;
-        public bool Customers { get { return _customers; } set { _customers = value; OnPropertyChanged(nameof(Customers)); } }
+        public bool Customers { get => _customers; set => Set(ref _customers, value); }
         private bool _gLAccounts;
-        public bool GLAccounts { get { return _gLAccounts; } set { _gLAccounts = value; OnPropertyChanged(nameof(GLAccounts)); } }
+        public bool GLAccounts { get => _gLAccounts; set => Set(ref _gLAccounts, value); }
         private bool _vendors;
-        public bool Vendors { get { return _vendors; } set { _vendors = value; OnPropertyChanged(nameof(Vendors)); } }
+        public bool Vendors { get => _vendors; set => Set(ref _vendors, value); }
         private bool _inventory;
-        public bool Inventory { get { return _inventory; } set { _inventory = value; OnPropertyChanged(nameof(Inventory)); } }
+        public bool Inventory { get => _inventory; set => Set(ref _inventory, value); }
         private bool _masterfiles;
-        public bool Masterfiles { get { return _masterfiles; } set { _masterfiles = value; OnPropertyChanged(nameof(Masterfiles)); } }
+        public bool Masterfiles { get => _masterfiles; set => Set(ref _masterfiles, value); }
         private bool _salesPersons;
-        public bool SalesPersons { get { return _salesPersons; } set { _salesPersons = value; OnPropertyChanged(nameof(SalesPersons)); } }
+        public bool SalesPersons { get => _salesPersons; set => Set(ref _salesPersons, value); }
         private bool _openItems;
-        public bool OpenItems { get { return _openItems; } set { _openItems = value; OnPropertyChanged(nameof(OpenItems)); } }
+        public bool OpenItems { get => _openItems; set => Set(ref _openItems, value); }
         private bool _gLTransactions;
-        public bool GLTransactions { get { return _gLTransactions; } set { _gLTransactions = value; OnPropertyChanged(nameof(GLTransactions)); } }
+        public bool GLTransactions { get => _gLTransactions; set => Set(ref _gLTransactions, value); }
     }
 
     public partial class UnallocatedAccListEntity : BaseEntity
     {
         private string _accNumber;
-        public string AccNumber { get { return _accNumber; } set { _accNumber = value; OnPropertyChanged(nameof(AccNumber)); } }
+        public string AccNumber { get => _accNumber; set => Set(ref _accNumber, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
     }
 
     public partial class UtilityPervCostCodesEntity : BaseEntity
     {
         private string _jobCode;
-        public string JobCode { get { return _jobCode; } set { _jobCode = value; OnPropertyChanged(nameof(JobCode)); } }
+        public string JobCode { get => _jobCode; set => Set(ref _jobCode, value); }
         private string _jobDesc;
-        public string JobDesc { get { return _jobDesc; } set { _jobDesc = value; OnPropertyChanged(nameof(JobDesc)); } }
+        public string JobDesc { get => _jobDesc; set => Set(ref _jobDesc, value); }
         private string _blocked;
-        public string Blocked { get { return _blocked; } set { _blocked = value; OnPropertyChanged(nameof(Blocked)); } }
+        public string Blocked { get => _blocked; set => Set(ref _blocked, value); }
     }
 
     public partial class UtilityPervCustomerMasterEntity : BaseEntity
     {
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _customerDesc;
-        public string CustomerDesc { get { return _customerDesc; } set { _customerDesc = value; OnPropertyChanged(nameof(CustomerDesc)); } }
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
     }
 
     public partial class UtilityPervLedgerTransactionsEntity : BaseEntity
@@ -216,18 +216,18 @@ namespace Palladium.Entities.ControlPanel
     public partial class UtilityProjectsEntity : BaseEntity
     {
         private string _center;
-        public string Center { get { return _center; } set { _center = value; OnPropertyChanged(nameof(Center)); } }
+        public string Center { get => _center; set => Set(ref _center, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _projName;
-        public string ProjName { get { return _projName; } set { _projName = value; OnPropertyChanged(nameof(ProjName)); } }
+        public string ProjName { get => _projName; set => Set(ref _projName, value); }
         private string _projNumber;
-        public string ProjNumber { get { return _projNumber; } set { _projNumber = value; OnPropertyChanged(nameof(ProjNumber)); } }
+        public string ProjNumber { get => _projNumber; set => Set(ref _projNumber, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
     }
 }

@@ -30,60 +30,60 @@ namespace Palladium.Entities.DataFields
     public partial class SOCustomEntity : BaseEntity
     {
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _customerDescription;
-        public string CustomerDescription { get { return _customerDescription; } set { _customerDescription = value; OnPropertyChanged(nameof(CustomerDescription)); } }
+        public string CustomerDescription { get => _customerDescription; set => Set(ref _customerDescription, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _remarks;
-        public string Remarks { get { return _remarks; } set { _remarks = value; OnPropertyChanged(nameof(Remarks)); } }
+        public string Remarks { get => _remarks; set => Set(ref _remarks, value); }
         private string _itemNumber;
-        public string ItemNumber { get { return _itemNumber; } set { _itemNumber = value; OnPropertyChanged(nameof(ItemNumber)); } }
+        public string ItemNumber { get => _itemNumber; set => Set(ref _itemNumber, value); }
         private string _itemDescription;
-        public string ItemDescription { get { return _itemDescription; } set { _itemDescription = value; OnPropertyChanged(nameof(ItemDescription)); } }
+        public string ItemDescription { get => _itemDescription; set => Set(ref _itemDescription, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private decimal _costPrice;
-        public decimal CostPrice { get { return _costPrice; } set { _costPrice = value; OnPropertyChanged(nameof(CostPrice)); } }
+        public decimal CostPrice { get => _costPrice; set => Set(ref _costPrice, value); }
         private decimal _totalPrice;
-        public decimal TotalPrice { get { return _totalPrice; } set { _totalPrice = value; OnPropertyChanged(nameof(TotalPrice)); } }
+        public decimal TotalPrice { get => _totalPrice; set => Set(ref _totalPrice, value); }
     }
 
     public partial class SOZenvafenEntity : BaseEntity
     {
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _itemBarcode;
-        public string ItemBarcode { get { return _itemBarcode; } set { _itemBarcode = value; OnPropertyChanged(nameof(ItemBarcode)); } }
+        public string ItemBarcode { get => _itemBarcode; set => Set(ref _itemBarcode, value); }
         private decimal _importPrice;
-        public decimal ImportPrice { get { return _importPrice; } set { _importPrice = value; OnPropertyChanged(nameof(ImportPrice)); } }
+        public decimal ImportPrice { get => _importPrice; set => Set(ref _importPrice, value); }
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _pONumber;
-        public string PONumber { get { return _pONumber; } set { _pONumber = value; OnPropertyChanged(nameof(PONumber)); } }
+        public string PONumber { get => _pONumber; set => Set(ref _pONumber, value); }
         private decimal _systemPrice;
-        public decimal SystemPrice { get { return _systemPrice; } set { _systemPrice = value; OnPropertyChanged(nameof(SystemPrice)); } }
+        public decimal SystemPrice { get => _systemPrice; set => Set(ref _systemPrice, value); }
         private string _itemDescription;
-        public string ItemDescription { get { return _itemDescription; } set { _itemDescription = value; OnPropertyChanged(nameof(ItemDescription)); } }
+        public string ItemDescription { get => _itemDescription; set => Set(ref _itemDescription, value); }
         private decimal _importTotal;
-        public decimal ImportTotal { get { return _importTotal; } set { _importTotal = value; OnPropertyChanged(nameof(ImportTotal)); } }
+        public decimal ImportTotal { get => _importTotal; set => Set(ref _importTotal, value); }
         private decimal _importDiscount;
-        public decimal ImportDiscount { get { return _importDiscount; } set { _importDiscount = value; OnPropertyChanged(nameof(ImportDiscount)); } }
+        public decimal ImportDiscount { get => _importDiscount; set => Set(ref _importDiscount, value); }
         private string _storeNumber;
-        public string StoreNumber { get { return _storeNumber; } set { _storeNumber = value; OnPropertyChanged(nameof(StoreNumber)); } }
+        public string StoreNumber { get => _storeNumber; set => Set(ref _storeNumber, value); }
         private string _eDI;
-        public string EDI { get { return _eDI; } set { _eDI = value; OnPropertyChanged(nameof(EDI)); } }
+        public string EDI { get => _eDI; set => Set(ref _eDI, value); }
         private string _locationName;
-        public string LocationName { get { return _locationName; } set { _locationName = value; OnPropertyChanged(nameof(LocationName)); } }
+        public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
         private DateTime _transactionDate;
-        public DateTime TransactionDate { get { return _transactionDate; } set { _transactionDate = value; OnPropertyChanged(nameof(TransactionDate)); } }
+        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private DateTime _deliveryDate;
-        public DateTime DeliveryDate { get { return _deliveryDate; } set { _deliveryDate = value; OnPropertyChanged(nameof(DeliveryDate)); } }
+        public DateTime DeliveryDate { get => _deliveryDate; set => Set(ref _deliveryDate, value); }
         private string _storeDescription;
-        public string StoreDescription { get { return _storeDescription; } set { _storeDescription = value; OnPropertyChanged(nameof(StoreDescription)); } }
+        public string StoreDescription { get => _storeDescription; set => Set(ref _storeDescription, value); }
         private string _customerGLN;
-        public string CustomerGLN { get { return _customerGLN; } set { _customerGLN = value; OnPropertyChanged(nameof(CustomerGLN)); } }
+        public string CustomerGLN { get => _customerGLN; set => Set(ref _customerGLN, value); }
         private decimal _systemTotal;
-        public decimal SystemTotal { get { return _systemTotal; } set { _systemTotal = value; OnPropertyChanged(nameof(SystemTotal)); } }
+        public decimal SystemTotal { get => _systemTotal; set => Set(ref _systemTotal, value); }
     }
 }

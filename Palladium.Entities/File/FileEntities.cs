@@ -30,14 +30,14 @@ namespace Palladium.Entities.File
     public partial class UpdateSalesOrderDispatchesEntity : BaseEntity
     {
         private string _dispatcherName;
-        public string DispatcherName { get { return _dispatcherName; } set { _dispatcherName = value; OnPropertyChanged(nameof(DispatcherName)); } }
+        public string DispatcherName { get => _dispatcherName; set => Set(ref _dispatcherName, value); }
         private DateTime _dispatchedD;
-        public DateTime DispatchedD { get { return _dispatchedD; } set { _dispatchedD = value; OnPropertyChanged(nameof(DispatchedD)); } }
+        public DateTime DispatchedD { get => _dispatchedD; set => Set(ref _dispatchedD, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private string _salesDocNumber;
-        public string SalesDocNumber { get { return _salesDocNumber; } set { _salesDocNumber = value; OnPropertyChanged(nameof(SalesDocNumber)); } }
+        public string SalesDocNumber { get => _salesDocNumber; set => Set(ref _salesDocNumber, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
     }
 }

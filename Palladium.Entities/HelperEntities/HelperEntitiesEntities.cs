@@ -30,34 +30,34 @@ namespace Palladium.Entities.HelperEntities
     public partial class CustomDASerialNumberEntity : BaseEntity
     {
         private string _docID;
-        public string DocID { get { return _docID; } set { _docID = value; OnPropertyChanged(nameof(DocID)); } }
+        public string DocID { get => _docID; set => Set(ref _docID, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private DateTime _updatedDate;
-        public DateTime UpdatedDate { get { return _updatedDate; } set { _updatedDate = value; OnPropertyChanged(nameof(UpdatedDate)); } }
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private int _type;
-        public int Type { get { return _type; } set { _type = value; OnPropertyChanged(nameof(Type)); } }
+        public int Type { get => _type; set => Set(ref _type, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private int _statusIn;
-        public int StatusIn { get { return _statusIn; } set { _statusIn = value; OnPropertyChanged(nameof(StatusIn)); } }
+        public int StatusIn { get => _statusIn; set => Set(ref _statusIn, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _serialNumber;
-        public string SerialNumber { get { return _serialNumber; } set { _serialNumber = value; OnPropertyChanged(nameof(SerialNumber)); } }
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private bool _isExpiryDate;
-        public bool IsExpiryDate { get { return _isExpiryDate; } set { _isExpiryDate = value; OnPropertyChanged(nameof(IsExpiryDate)); } }
+        public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
         private string _binID;
-        public string BinID { get { return _binID; } set { _binID = value; OnPropertyChanged(nameof(BinID)); } }
+        public string BinID { get => _binID; set => Set(ref _binID, value); }
         private DateTime? _expiryDate;
-        public DateTime? ExpiryDate { get { return _expiryDate; } set { _expiryDate = value; OnPropertyChanged(nameof(ExpiryDate)); } }
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private bool _isSerialLotType;
-        public bool IsSerialLotType { get { return _isSerialLotType; } set { _isSerialLotType = value; OnPropertyChanged(nameof(IsSerialLotType)); } }
+        public bool IsSerialLotType { get => _isSerialLotType; set => Set(ref _isSerialLotType, value); }
         private int _statusOut;
-        public int StatusOut { get { return _statusOut; } set { _statusOut = value; OnPropertyChanged(nameof(StatusOut)); } }
+        public int StatusOut { get => _statusOut; set => Set(ref _statusOut, value); }
     }
 }

@@ -30,7 +30,7 @@ namespace Palladium.Entities.Inventory
     public partial class InvAdjustmentsDocEntity : BaseEntity
     {
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
     }
 
     public partial class InvAdjustmentsEntity : BaseEntity
@@ -44,112 +44,112 @@ namespace Palladium.Entities.Inventory
     public partial class InvRepackDocEntity : BaseEntity
     {
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _repackDocIDText;
-        public string RepackDocIDText { get { return _repackDocIDText; } set { _repackDocIDText = value; OnPropertyChanged(nameof(RepackDocIDText)); } }
+        public string RepackDocIDText { get => _repackDocIDText; set => Set(ref _repackDocIDText, value); }
         private string _repackagingReasonCode;
-        public string RepackagingReasonCode { get { return _repackagingReasonCode; } set { _repackagingReasonCode = value; OnPropertyChanged(nameof(RepackagingReasonCode)); } }
+        public string RepackagingReasonCode { get => _repackagingReasonCode; set => Set(ref _repackagingReasonCode, value); }
         private long _jourID;
-        public long JourID { get { return _jourID; } set { _jourID = value; OnPropertyChanged(nameof(JourID)); } }
+        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private decimal _totalWeightOriginal;
-        public decimal TotalWeightOriginal { get { return _totalWeightOriginal; } set { _totalWeightOriginal = value; OnPropertyChanged(nameof(TotalWeightOriginal)); } }
+        public decimal TotalWeightOriginal { get => _totalWeightOriginal; set => Set(ref _totalWeightOriginal, value); }
         private decimal _totalWeightRepackaged;
-        public decimal TotalWeightRepackaged { get { return _totalWeightRepackaged; } set { _totalWeightRepackaged = value; OnPropertyChanged(nameof(TotalWeightRepackaged)); } }
+        public decimal TotalWeightRepackaged { get => _totalWeightRepackaged; set => Set(ref _totalWeightRepackaged, value); }
         private decimal _totalCostOriginal;
-        public decimal TotalCostOriginal { get { return _totalCostOriginal; } set { _totalCostOriginal = value; OnPropertyChanged(nameof(TotalCostOriginal)); } }
+        public decimal TotalCostOriginal { get => _totalCostOriginal; set => Set(ref _totalCostOriginal, value); }
         private decimal _totalCostRepackaged;
-        public decimal TotalCostRepackaged { get { return _totalCostRepackaged; } set { _totalCostRepackaged = value; OnPropertyChanged(nameof(TotalCostRepackaged)); } }
+        public decimal TotalCostRepackaged { get => _totalCostRepackaged; set => Set(ref _totalCostRepackaged, value); }
     }
 
     public partial class InvRepackingHelperEntity : BaseEntity
     {
         private long _journalID;
-        public long JournalID { get { return _journalID; } set { _journalID = value; OnPropertyChanged(nameof(JournalID)); } }
+        public long JournalID { get => _journalID; set => Set(ref _journalID, value); }
         private string _batchOutItems;
-        public string BatchOutItems { get { return _batchOutItems; } set { _batchOutItems = value; OnPropertyChanged(nameof(BatchOutItems)); } }
+        public string BatchOutItems { get => _batchOutItems; set => Set(ref _batchOutItems, value); }
         private long _nextDocNumber;
-        public long NextDocNumber { get { return _nextDocNumber; } set { _nextDocNumber = value; OnPropertyChanged(nameof(NextDocNumber)); } }
+        public long NextDocNumber { get => _nextDocNumber; set => Set(ref _nextDocNumber, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private string _tempGuid;
-        public string TempGuid { get { return _tempGuid; } set { _tempGuid = value; OnPropertyChanged(nameof(TempGuid)); } }
+        public string TempGuid { get => _tempGuid; set => Set(ref _tempGuid, value); }
         private decimal _originalWeight;
-        public decimal OriginalWeight { get { return _originalWeight; } set { _originalWeight = value; OnPropertyChanged(nameof(OriginalWeight)); } }
+        public decimal OriginalWeight { get => _originalWeight; set => Set(ref _originalWeight, value); }
         private decimal _originalCost;
-        public decimal OriginalCost { get { return _originalCost; } set { _originalCost = value; OnPropertyChanged(nameof(OriginalCost)); } }
+        public decimal OriginalCost { get => _originalCost; set => Set(ref _originalCost, value); }
         private decimal _repackagedWeight;
-        public decimal RepackagedWeight { get { return _repackagedWeight; } set { _repackagedWeight = value; OnPropertyChanged(nameof(RepackagedWeight)); } }
+        public decimal RepackagedWeight { get => _repackagedWeight; set => Set(ref _repackagedWeight, value); }
         private decimal _repackagedCost;
-        public decimal RepackagedCost { get { return _repackagedCost; } set { _repackagedCost = value; OnPropertyChanged(nameof(RepackagedCost)); } }
+        public decimal RepackagedCost { get => _repackagedCost; set => Set(ref _repackagedCost, value); }
         private List<string> _reasonsList;
-        public List<string> ReasonsList { get { return _reasonsList; } set { _reasonsList = value; OnPropertyChanged(nameof(ReasonsList)); } }
+        public List<string> ReasonsList { get => _reasonsList; set => Set(ref _reasonsList, value); }
         private string _selectedReason;
-        public string SelectedReason { get { return _selectedReason; } set { _selectedReason = value; OnPropertyChanged(nameof(SelectedReason)); } }
+        public string SelectedReason { get => _selectedReason; set => Set(ref _selectedReason, value); }
         private List<string> _departmentList;
-        public List<string> DepartmentList { get { return _departmentList; } set { _departmentList = value; OnPropertyChanged(nameof(DepartmentList)); } }
+        public List<string> DepartmentList { get => _departmentList; set => Set(ref _departmentList, value); }
         private string _selectedDepartment;
-        public string SelectedDepartment { get { return _selectedDepartment; } set { _selectedDepartment = value; OnPropertyChanged(nameof(SelectedDepartment)); } }
+        public string SelectedDepartment { get => _selectedDepartment; set => Set(ref _selectedDepartment, value); }
         private ObservableCollection<RepackingItemsEntity> _originalItems;
-        public ObservableCollection<RepackingItemsEntity> OriginalItems { get { return _originalItems; } set { _originalItems = value; OnPropertyChanged(nameof(OriginalItems)); } }
+        public ObservableCollection<RepackingItemsEntity> OriginalItems { get => _originalItems; set => Set(ref _originalItems, value); }
         private ObservableCollection<RepackingItemsEntity> _repackagedItems;
-        public ObservableCollection<RepackingItemsEntity> RepackagedItems { get { return _repackagedItems; } set { _repackagedItems = value; OnPropertyChanged(nameof(RepackagedItems)); } }
+        public ObservableCollection<RepackingItemsEntity> RepackagedItems { get => _repackagedItems; set => Set(ref _repackagedItems, value); }
         private DateTime _documentDate;
-        public DateTime DocumentDate { get { return _documentDate; } set { _documentDate = value; OnPropertyChanged(nameof(DocumentDate)); } }
+        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
         private string _exceptionData;
-        public string ExceptionData { get { return _exceptionData; } set { _exceptionData = value; OnPropertyChanged(nameof(ExceptionData)); } }
+        public string ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
         private string _pL_DepartmentEnabled;
-        public string PL_DepartmentEnabled { get { return _pL_DepartmentEnabled; } set { _pL_DepartmentEnabled = value; OnPropertyChanged(nameof(PL_DepartmentEnabled)); } }
+        public string PL_DepartmentEnabled { get => _pL_DepartmentEnabled; set => Set(ref _pL_DepartmentEnabled, value); }
         private bool _pL_NonIntegratedStock;
-        public bool PL_NonIntegratedStock { get { return _pL_NonIntegratedStock; } set { _pL_NonIntegratedStock = value; OnPropertyChanged(nameof(PL_NonIntegratedStock)); } }
+        public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _pL_HomeCurrencyCode;
-        public string PL_HomeCurrencyCode { get { return _pL_HomeCurrencyCode; } set { _pL_HomeCurrencyCode = value; OnPropertyChanged(nameof(PL_HomeCurrencyCode)); } }
+        public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private string _pL_CurrentUser;
-        public string PL_CurrentUser { get { return _pL_CurrentUser; } set { _pL_CurrentUser = value; OnPropertyChanged(nameof(PL_CurrentUser)); } }
+        public string PL_CurrentUser { get => _pL_CurrentUser; set => Set(ref _pL_CurrentUser, value); }
     }
 
     public partial class RepackingItemsEntity : BaseEntity
     {
         private decimal _quantity;
-        public decimal Quantity { get { return _quantity; } set { _quantity = value; OnPropertyChanged(nameof(Quantity)); } }
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _number;
-        public string Number { get { return _number; } set { _number = value; OnPropertyChanged(nameof(Number)); } }
+        public string Number { get => _number; set => Set(ref _number, value); }
         private List<SerialNumberEntity> _userData;
-        public List<SerialNumberEntity> UserData { get { return _userData; } set { _userData = value; OnPropertyChanged(nameof(UserData)); } }
+        public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private string _serialLot;
-        public string SerialLot { get { return _serialLot; } set { _serialLot = value; OnPropertyChanged(nameof(SerialLot)); } }
+        public string SerialLot { get => _serialLot; set => Set(ref _serialLot, value); }
         private decimal _unitWeight;
-        public decimal UnitWeight { get { return _unitWeight; } set { _unitWeight = value; OnPropertyChanged(nameof(UnitWeight)); } }
+        public decimal UnitWeight { get => _unitWeight; set => Set(ref _unitWeight, value); }
         private bool _isInventorySerialNumberType;
-        public bool IsInventorySerialNumberType { get { return _isInventorySerialNumberType; } set { _isInventorySerialNumberType = value; OnPropertyChanged(nameof(IsInventorySerialNumberType)); } }
+        public bool IsInventorySerialNumberType { get => _isInventorySerialNumberType; set => Set(ref _isInventorySerialNumberType, value); }
         private decimal _unitCost;
-        public decimal UnitCost { get { return _unitCost; } set { _unitCost = value; OnPropertyChanged(nameof(UnitCost)); } }
+        public decimal UnitCost { get => _unitCost; set => Set(ref _unitCost, value); }
         private decimal _totalWeight;
-        public decimal TotalWeight { get { return _totalWeight; } set { _totalWeight = value; OnPropertyChanged(nameof(TotalWeight)); } }
+        public decimal TotalWeight { get => _totalWeight; set => Set(ref _totalWeight, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private bool _serialDimensionFlag;
-        public bool SerialDimensionFlag { get { return _serialDimensionFlag; } set { _serialDimensionFlag = value; OnPropertyChanged(nameof(SerialDimensionFlag)); } }
+        public bool SerialDimensionFlag { get => _serialDimensionFlag; set => Set(ref _serialDimensionFlag, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private bool _isOriginalItem;
-        public bool IsOriginalItem { get { return _isOriginalItem; } set { _isOriginalItem = value; OnPropertyChanged(nameof(IsOriginalItem)); } }
+        public bool IsOriginalItem { get => _isOriginalItem; set => Set(ref _isOriginalItem, value); }
     }
 
     public partial class WmsImportEntity : BaseEntity
     {
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _fileName;
-        public string FileName { get { return _fileName; } set { _fileName = value; OnPropertyChanged(nameof(FileName)); } }
+        public string FileName { get => _fileName; set => Set(ref _fileName, value); }
         private byte[] _file;
-        public byte[] File { get { return _file; } set { _file = value; OnPropertyChanged(nameof(File)); } }
+        public byte[] File { get => _file; set => Set(ref _file, value); }
     }
 }

@@ -30,70 +30,70 @@ namespace Palladium.Entities.LogIn
     public partial class KenyaUserBranchRequestEntity : BaseEntity
     {
         private int _userId;
-        public int userId { get { return _userId; } set { _userId = value; OnPropertyChanged(nameof(userId)); } }
+        public int userId { get => _userId; set => Set(ref _userId, value); }
         private string _userNm;
-        public string userNm { get { return _userNm; } set { _userNm = value; OnPropertyChanged(nameof(userNm)); } }
+        public string userNm { get => _userNm; set => Set(ref _userNm, value); }
         private string _pwd;
-        public string pwd { get { return _pwd; } set { _pwd = value; OnPropertyChanged(nameof(pwd)); } }
+        public string pwd { get => _pwd; set => Set(ref _pwd, value); }
         private string _adrs;
-        public string adrs { get { return _adrs; } set { _adrs = value; OnPropertyChanged(nameof(adrs)); } }
+        public string adrs { get => _adrs; set => Set(ref _adrs, value); }
         private string _cntc;
-        public string cntc { get { return _cntc; } set { _cntc = value; OnPropertyChanged(nameof(cntc)); } }
+        public string cntc { get => _cntc; set => Set(ref _cntc, value); }
         private string _authCd;
-        public string authCd { get { return _authCd; } set { _authCd = value; OnPropertyChanged(nameof(authCd)); } }
+        public string authCd { get => _authCd; set => Set(ref _authCd, value); }
         private string _remark;
-        public string remark { get { return _remark; } set { _remark = value; OnPropertyChanged(nameof(remark)); } }
+        public string remark { get => _remark; set => Set(ref _remark, value); }
         private string _useYn;
-        public string useYn { get { return _useYn; } set { _useYn = value; OnPropertyChanged(nameof(useYn)); } }
+        public string useYn { get => _useYn; set => Set(ref _useYn, value); }
         private string _regrNm;
-        public string regrNm { get { return _regrNm; } set { _regrNm = value; OnPropertyChanged(nameof(regrNm)); } }
+        public string regrNm { get => _regrNm; set => Set(ref _regrNm, value); }
         private string _regrId;
-        public string regrId { get { return _regrId; } set { _regrId = value; OnPropertyChanged(nameof(regrId)); } }
+        public string regrId { get => _regrId; set => Set(ref _regrId, value); }
         private string _modrNm;
-        public string modrNm { get { return _modrNm; } set { _modrNm = value; OnPropertyChanged(nameof(modrNm)); } }
+        public string modrNm { get => _modrNm; set => Set(ref _modrNm, value); }
         private string _modrId;
-        public string modrId { get { return _modrId; } set { _modrId = value; OnPropertyChanged(nameof(modrId)); } }
+        public string modrId { get => _modrId; set => Set(ref _modrId, value); }
     }
 
     public partial class PasswordPolicyEntity : BaseEntity
     {
         private int _maxLength;
-        public int MaxLength { get { return _maxLength; } set { _maxLength = value; OnPropertyChanged(nameof(MaxLength)); } }
+        public int MaxLength { get => _maxLength; set => Set(ref _maxLength, value); }
         private int _minLength;
-        public int MinLength { get { return _minLength; } set { _minLength = value; OnPropertyChanged(nameof(MinLength)); } }
+        public int MinLength { get => _minLength; set => Set(ref _minLength, value); }
         private int _noOfUppercaseLetters;
-        public int NoOfUppercaseLetters { get { return _noOfUppercaseLetters; } set { _noOfUppercaseLetters = value; OnPropertyChanged(nameof(NoOfUppercaseLetters)); } }
+        public int NoOfUppercaseLetters { get => _noOfUppercaseLetters; set => Set(ref _noOfUppercaseLetters, value); }
         private int _noOfDigits;
-        public int NoOfDigits { get { return _noOfDigits; } set { _noOfDigits = value; OnPropertyChanged(nameof(NoOfDigits)); } }
+        public int NoOfDigits { get => _noOfDigits; set => Set(ref _noOfDigits, value); }
         private int _noOfSpecialLetters;
-        public int NoOfSpecialLetters { get { return _noOfSpecialLetters; } set { _noOfSpecialLetters = value; OnPropertyChanged(nameof(NoOfSpecialLetters)); } }
+        public int NoOfSpecialLetters { get => _noOfSpecialLetters; set => Set(ref _noOfSpecialLetters, value); }
         private bool _isApplied;
-        public bool IsApplied { get { return _isApplied; } set { _isApplied = value; OnPropertyChanged(nameof(IsApplied)); } }
+        public bool IsApplied { get => _isApplied; set => Set(ref _isApplied, value); }
         private int _passwordAgeInterval;
-        public int PasswordAgeInterval { get { return _passwordAgeInterval; } set { _passwordAgeInterval = value; OnPropertyChanged(nameof(PasswordAgeInterval)); } }
+        public int PasswordAgeInterval { get => _passwordAgeInterval; set => Set(ref _passwordAgeInterval, value); }
         private int _sessionTimeOutInterval;
-        public int SessionTimeOutInterval { get { return _sessionTimeOutInterval; } set { _sessionTimeOutInterval = value; OnPropertyChanged(nameof(SessionTimeOutInterval)); } }
+        public int SessionTimeOutInterval { get => _sessionTimeOutInterval; set => Set(ref _sessionTimeOutInterval, value); }
         private bool _isSendEmailOnLogin;
-        public bool IsSendEmailOnLogin { get { return _isSendEmailOnLogin; } set { _isSendEmailOnLogin = value; OnPropertyChanged(nameof(IsSendEmailOnLogin)); } }
+        public bool IsSendEmailOnLogin { get => _isSendEmailOnLogin; set => Set(ref _isSendEmailOnLogin, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _policyName;
-        public string PolicyName { get { return _policyName; } set { _policyName = value; OnPropertyChanged(nameof(PolicyName)); } }
+        public string PolicyName { get => _policyName; set => Set(ref _policyName, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _modifiedBy;
-        public string ModifiedBy { get { return _modifiedBy; } set { _modifiedBy = value; OnPropertyChanged(nameof(ModifiedBy)); } }
+        public string ModifiedBy { get => _modifiedBy; set => Set(ref _modifiedBy, value); }
     }
 
     public partial class StatasticsDisplayEntity : BaseEntity
     {
         private ObservableCollection<UserStatasticsEntity> _allUserCount;
-        public ObservableCollection<UserStatasticsEntity> AllUserCount { get { return _allUserCount; } set { _allUserCount = value; OnPropertyChanged(nameof(AllUserCount)); } }
+        public ObservableCollection<UserStatasticsEntity> AllUserCount { get => _allUserCount; set => Set(ref _allUserCount, value); }
         private ObservableCollection<UserStatasticsEntity> _userCount;
-        public ObservableCollection<UserStatasticsEntity> UserCount { get { return _userCount; } set { _userCount = value; OnPropertyChanged(nameof(UserCount)); } }
+        public ObservableCollection<UserStatasticsEntity> UserCount { get => _userCount; set => Set(ref _userCount, value); }
         private string _itemText;
-        public string ItemText { get { return _itemText; } set { _itemText = value; OnPropertyChanged(nameof(ItemText)); } }
+        public string ItemText { get => _itemText; set => Set(ref _itemText, value); }
         private decimal _percent;
-        public decimal Percent { get { return _percent; } set { _percent = value; OnPropertyChanged(nameof(Percent)); } }
+        public decimal Percent { get => _percent; set => Set(ref _percent, value); }
     }
 }

@@ -30,10 +30,10 @@ namespace Palladium.Entities.PartialEntities
     public partial class SummaryDetailEntity : BaseEntity
     {
         private int _month;
-        public int Month { get { return _month; } set { _month = value; OnPropertyChanged(nameof(Month)); } }
+        public int Month { get => _month; set => Set(ref _month, value); }
         private string _profit;
-        public string Profit { get { return _profit; } set { _profit = value; OnPropertyChanged(nameof(Profit)); } }
+        public string Profit { get => _profit; set => Set(ref _profit, value); }
         private decimal _expense;
-        public decimal Expense { get { return _expense; } set { _expense = value; OnPropertyChanged(nameof(Expense)); } }
+        public decimal Expense { get => _expense; set => Set(ref _expense, value); }
     }
 }

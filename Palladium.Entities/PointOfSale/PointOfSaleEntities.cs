@@ -38,97 +38,95 @@ namespace Palladium.Entities.PointOfSale
     public partial class ChangeUserEntity : BaseEntity
     {
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _uidSessionID;
-        public string UidSessionID { get { return _uidSessionID; } set { _uidSessionID = value; OnPropertyChanged(nameof(UidSessionID)); } }
-        private string _jSONSerilaize;
-        public string JSONSerilaize { get { return _jSONSerilaize; } set { _jSONSerilaize = value; OnPropertyChanged(nameof(JSONSerilaize)); } }
+        public string UidSessionID { get => _uidSessionID; set => Set(ref _uidSessionID, value); }
     }
 
     public partial class CustomShapes : BaseEntity
     {
         private string _shape;
-        public string Shape { get { return _shape; } set { _shape = value; OnPropertyChanged(nameof(Shape)); } }
+        public string Shape { get => _shape; set => Set(ref _shape, value); }
         private string _name;
-        public string Name { get { return _name; } set { _name = value; OnPropertyChanged(nameof(Name)); } }
+        public string Name { get => _name; set => Set(ref _name, value); }
     }
 
     public partial class CustomerPickEntity : BaseEntity
     {
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _custDesc;
-        public string CustDesc { get { return _custDesc; } set { _custDesc = value; OnPropertyChanged(nameof(CustDesc)); } }
+        public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private bool _isRowSelected;
-        public bool IsRowSelected { get { return _isRowSelected; } set { _isRowSelected = value; OnPropertyChanged(nameof(IsRowSelected)); } }
+        public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private bool _isInActive;
-        public bool IsInActive { get { return _isInActive; } set { _isInActive = value; OnPropertyChanged(nameof(IsInActive)); } }
+        public bool IsInActive { get => _isInActive; set => Set(ref _isInActive, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _phone;
-        public string Phone { get { return _phone; } set { _phone = value; OnPropertyChanged(nameof(Phone)); } }
+        public string Phone { get => _phone; set => Set(ref _phone, value); }
         private string _field1;
-        public string Field1 { get { return _field1; } set { _field1 = value; OnPropertyChanged(nameof(Field1)); } }
+        public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
-        public string Field2 { get { return _field2; } set { _field2 = value; OnPropertyChanged(nameof(Field2)); } }
+        public string Field2 { get => _field2; set => Set(ref _field2, value); }
         private string _field3;
-        public string Field3 { get { return _field3; } set { _field3 = value; OnPropertyChanged(nameof(Field3)); } }
+        public string Field3 { get => _field3; set => Set(ref _field3, value); }
         private string _field4;
-        public string Field4 { get { return _field4; } set { _field4 = value; OnPropertyChanged(nameof(Field4)); } }
+        public string Field4 { get => _field4; set => Set(ref _field4, value); }
         private string _field5;
-        public string Field5 { get { return _field5; } set { _field5 = value; OnPropertyChanged(nameof(Field5)); } }
+        public string Field5 { get => _field5; set => Set(ref _field5, value); }
         private string _field6;
-        public string Field6 { get { return _field6; } set { _field6 = value; OnPropertyChanged(nameof(Field6)); } }
+        public string Field6 { get => _field6; set => Set(ref _field6, value); }
     }
 
     public partial class DefaultNoteOptionPosEntity : BaseEntity
     {
         private string _autoSMSInv;
-        public string AutoSMSInv { get { return _autoSMSInv; } set { _autoSMSInv = value; OnPropertyChanged(nameof(AutoSMSInv)); } }
+        public string AutoSMSInv { get => _autoSMSInv; set => Set(ref _autoSMSInv, value); }
         private bool _isAutoSMSInv;
-        public bool IsAutoSMSInv { get { return _isAutoSMSInv; } set { _isAutoSMSInv = value; OnPropertyChanged(nameof(IsAutoSMSInv)); } }
+        public bool IsAutoSMSInv { get => _isAutoSMSInv; set => Set(ref _isAutoSMSInv, value); }
         private string _autoInv;
-        public string AutoInv { get { return _autoInv; } set { _autoInv = value; OnPropertyChanged(nameof(AutoInv)); } }
+        public string AutoInv { get => _autoInv; set => Set(ref _autoInv, value); }
         private string _autoSO;
-        public string AutoSO { get { return _autoSO; } set { _autoSO = value; OnPropertyChanged(nameof(AutoSO)); } }
+        public string AutoSO { get => _autoSO; set => Set(ref _autoSO, value); }
         private string _autoQU;
-        public string AutoQU { get { return _autoQU; } set { _autoQU = value; OnPropertyChanged(nameof(AutoQU)); } }
+        public string AutoQU { get => _autoQU; set => Set(ref _autoQU, value); }
         private string _autoLB;
-        public string AutoLB { get { return _autoLB; } set { _autoLB = value; OnPropertyChanged(nameof(AutoLB)); } }
+        public string AutoLB { get => _autoLB; set => Set(ref _autoLB, value); }
     }
 
     public partial class DefaultSalesPersonDepartmentEntity : BaseEntity
     {
         private bool _aRDefSP;
-        public bool ARDefSP { get { return _aRDefSP; } set { _aRDefSP = value; OnPropertyChanged(nameof(ARDefSP)); } }
+        public bool ARDefSP { get => _aRDefSP; set => Set(ref _aRDefSP, value); }
         private bool _pOSEnableUDF;
-        public bool POSEnableUDF { get { return _pOSEnableUDF; } set { _pOSEnableUDF = value; OnPropertyChanged(nameof(POSEnableUDF)); } }
+        public bool POSEnableUDF { get => _pOSEnableUDF; set => Set(ref _pOSEnableUDF, value); }
         private bool _pOSEnableUpsell;
-        public bool POSEnableUpsell { get { return _pOSEnableUpsell; } set { _pOSEnableUpsell = value; OnPropertyChanged(nameof(POSEnableUpsell)); } }
+        public bool POSEnableUpsell { get => _pOSEnableUpsell; set => Set(ref _pOSEnableUpsell, value); }
         private bool _aRRequestVAT;
-        public bool ARRequestVAT { get { return _aRRequestVAT; } set { _aRRequestVAT = value; OnPropertyChanged(nameof(ARRequestVAT)); } }
+        public bool ARRequestVAT { get => _aRRequestVAT; set => Set(ref _aRRequestVAT, value); }
         private decimal _aRMinValueForVAT;
-        public decimal ARMinValueForVAT { get { return _aRMinValueForVAT; } set { _aRMinValueForVAT = value; OnPropertyChanged(nameof(ARMinValueForVAT)); } }
+        public decimal ARMinValueForVAT { get => _aRMinValueForVAT; set => Set(ref _aRMinValueForVAT, value); }
         private bool _aRReceiptsOnSalesOrder;
-        public bool ARReceiptsOnSalesOrder { get { return _aRReceiptsOnSalesOrder; } set { _aRReceiptsOnSalesOrder = value; OnPropertyChanged(nameof(ARReceiptsOnSalesOrder)); } }
+        public bool ARReceiptsOnSalesOrder { get => _aRReceiptsOnSalesOrder; set => Set(ref _aRReceiptsOnSalesOrder, value); }
     }
 
     public partial class DiscountEntity : BaseEntity
     {
         private string _strPartNumber;
-        public string strPartNumber { get { return _strPartNumber; } set { _strPartNumber = value; OnPropertyChanged(nameof(strPartNumber)); } }
+        public string strPartNumber { get => _strPartNumber; set => Set(ref _strPartNumber, value); }
     }
 
     public partial class DocumentsEmailDetails : BaseEntity
     {
         private string _customer;
-        public string Customer { get { return _customer; } set { _customer = value; OnPropertyChanged(nameof(Customer)); } }
+        public string Customer { get => _customer; set => Set(ref _customer, value); }
         private string _emailId;
-        public string EmailId { get { return _emailId; } set { _emailId = value; OnPropertyChanged(nameof(EmailId)); } }
+        public string EmailId { get => _emailId; set => Set(ref _emailId, value); }
         private bool _isNewsSubscribed;
-        public bool IsNewsSubscribed { get { return _isNewsSubscribed; } set { _isNewsSubscribed = value; OnPropertyChanged(nameof(IsNewsSubscribed)); } }
+        public bool IsNewsSubscribed { get => _isNewsSubscribed; set => Set(ref _isNewsSubscribed, value); }
         private decimal _grandTotal;
-        public decimal GrandTotal { get { return _grandTotal; } set { _grandTotal = value; OnPropertyChanged(nameof(GrandTotal)); } }
+        public decimal GrandTotal { get => _grandTotal; set => Set(ref _grandTotal, value); }
     }
 
     public partial class GLEntryEntity : BaseEntity
@@ -142,89 +140,89 @@ namespace Palladium.Entities.PointOfSale
     public partial class GetCustomerCountEntity : BaseEntity
     {
         private string _customerCount;
-        public string CustomerCount { get { return _customerCount; } set { _customerCount = value; OnPropertyChanged(nameof(CustomerCount)); } }
+        public string CustomerCount { get => _customerCount; set => Set(ref _customerCount, value); }
     }
 
     public partial class GetCustomerPickerFormDataSetEntity : BaseEntity
     {
         private string _sQCurrency;
-        public string SQCurrency { get { return _sQCurrency; } set { _sQCurrency = value; OnPropertyChanged(nameof(SQCurrency)); } }
+        public string SQCurrency { get => _sQCurrency; set => Set(ref _sQCurrency, value); }
         private bool _isActive;
-        public bool IsActive { get { return _isActive; } set { _isActive = value; OnPropertyChanged(nameof(IsActive)); } }
+        public bool IsActive { get => _isActive; set => Set(ref _isActive, value); }
         private bool _isInvoice;
-        public bool IsInvoice { get { return _isInvoice; } set { _isInvoice = value; OnPropertyChanged(nameof(IsInvoice)); } }
+        public bool IsInvoice { get => _isInvoice; set => Set(ref _isInvoice, value); }
         private string _homeCurrencyCode;
-        public string HomeCurrencyCode { get { return _homeCurrencyCode; } set { _homeCurrencyCode = value; OnPropertyChanged(nameof(HomeCurrencyCode)); } }
+        public string HomeCurrencyCode { get => _homeCurrencyCode; set => Set(ref _homeCurrencyCode, value); }
         private int _consolidated;
-        public int Consolidated { get { return _consolidated; } set { _consolidated = value; OnPropertyChanged(nameof(Consolidated)); } }
+        public int Consolidated { get => _consolidated; set => Set(ref _consolidated, value); }
         private string _sQUserName;
-        public string SQUserName { get { return _sQUserName; } set { _sQUserName = value; OnPropertyChanged(nameof(SQUserName)); } }
+        public string SQUserName { get => _sQUserName; set => Set(ref _sQUserName, value); }
         private string _searchText;
-        public string SearchText { get { return _searchText; } set { _searchText = value; OnPropertyChanged(nameof(SearchText)); } }
+        public string SearchText { get => _searchText; set => Set(ref _searchText, value); }
         private int _pageSize;
-        public int PageSize { get { return _pageSize; } set { _pageSize = value; OnPropertyChanged(nameof(PageSize)); } }
+        public int PageSize { get => _pageSize; set => Set(ref _pageSize, value); }
         private int _pageIndex;
-        public int PageIndex { get { return _pageIndex; } set { _pageIndex = value; OnPropertyChanged(nameof(PageIndex)); } }
+        public int PageIndex { get => _pageIndex; set => Set(ref _pageIndex, value); }
         private int _option;
-        public int Option { get { return _option; } set { _option = value; OnPropertyChanged(nameof(Option)); } }
+        public int Option { get => _option; set => Set(ref _option, value); }
         private bool _isExactMatch;
-        public bool IsExactMatch { get { return _isExactMatch; } set { _isExactMatch = value; OnPropertyChanged(nameof(IsExactMatch)); } }
+        public bool IsExactMatch { get => _isExactMatch; set => Set(ref _isExactMatch, value); }
     }
 
     public partial class GetDrawerDeptReciptByDrawerNameEntity : BaseEntity
     {
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _accReceipt;
-        public string AccReceipt { get { return _accReceipt; } set { _accReceipt = value; OnPropertyChanged(nameof(AccReceipt)); } }
+        public string AccReceipt { get => _accReceipt; set => Set(ref _accReceipt, value); }
     }
 
     public partial class GetDrawerInfoByDrawerNameEntity : BaseEntity
     {
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
     }
 
     public partial class GetPOSDrsLocationsEntity : BaseEntity
     {
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private int _locCount;
-        public int LocCount { get { return _locCount; } set { _locCount = value; OnPropertyChanged(nameof(LocCount)); } }
+        public int LocCount { get => _locCount; set => Set(ref _locCount, value); }
         private bool _isDefault;
-        public bool IsDefault { get { return _isDefault; } set { _isDefault = value; OnPropertyChanged(nameof(IsDefault)); } }
+        public bool IsDefault { get => _isDefault; set => Set(ref _isDefault, value); }
     }
 
     public partial class GetPoleDisplayEntity : BaseEntity
     {
         private string _waitText1;
-        public string WaitText1 { get { return _waitText1; } set { _waitText1 = value; OnPropertyChanged(nameof(WaitText1)); } }
+        public string WaitText1 { get => _waitText1; set => Set(ref _waitText1, value); }
         private string _waitText2;
-        public string WaitText2 { get { return _waitText2; } set { _waitText2 = value; OnPropertyChanged(nameof(WaitText2)); } }
+        public string WaitText2 { get => _waitText2; set => Set(ref _waitText2, value); }
         private string _cOMPort;
-        public string COMPort { get { return _cOMPort; } set { _cOMPort = value; OnPropertyChanged(nameof(COMPort)); } }
+        public string COMPort { get => _cOMPort; set => Set(ref _cOMPort, value); }
     }
 
     public partial class GetUserDetailFromuserEntity : BaseEntity
     {
         private bool _isPOSOrders;
-        public bool IsPOSOrders { get { return _isPOSOrders; } set { _isPOSOrders = value; OnPropertyChanged(nameof(IsPOSOrders)); } }
+        public bool IsPOSOrders { get => _isPOSOrders; set => Set(ref _isPOSOrders, value); }
         private bool _isPOSQuotes;
-        public bool IsPOSQuotes { get { return _isPOSQuotes; } set { _isPOSQuotes = value; OnPropertyChanged(nameof(IsPOSQuotes)); } }
+        public bool IsPOSQuotes { get => _isPOSQuotes; set => Set(ref _isPOSQuotes, value); }
         private bool _isPOSLayby;
-        public bool IsPOSLayby { get { return _isPOSLayby; } set { _isPOSLayby = value; OnPropertyChanged(nameof(IsPOSLayby)); } }
+        public bool IsPOSLayby { get => _isPOSLayby; set => Set(ref _isPOSLayby, value); }
         private bool _isPOSConvertOrders;
-        public bool IsPOSConvertOrders { get { return _isPOSConvertOrders; } set { _isPOSConvertOrders = value; OnPropertyChanged(nameof(IsPOSConvertOrders)); } }
+        public bool IsPOSConvertOrders { get => _isPOSConvertOrders; set => Set(ref _isPOSConvertOrders, value); }
         private bool _isPOSConvertQuotes;
-        public bool IsPOSConvertQuotes { get { return _isPOSConvertQuotes; } set { _isPOSConvertQuotes = value; OnPropertyChanged(nameof(IsPOSConvertQuotes)); } }
+        public bool IsPOSConvertQuotes { get => _isPOSConvertQuotes; set => Set(ref _isPOSConvertQuotes, value); }
         private bool _isPOSConvertLayby;
-        public bool IsPOSConvertLayby { get { return _isPOSConvertLayby; } set { _isPOSConvertLayby = value; OnPropertyChanged(nameof(IsPOSConvertLayby)); } }
+        public bool IsPOSConvertLayby { get => _isPOSConvertLayby; set => Set(ref _isPOSConvertLayby, value); }
         private bool _isInvCanChangeSellingPrice;
-        public bool IsInvCanChangeSellingPrice { get { return _isInvCanChangeSellingPrice; } set { _isInvCanChangeSellingPrice = value; OnPropertyChanged(nameof(IsInvCanChangeSellingPrice)); } }
+        public bool IsInvCanChangeSellingPrice { get => _isInvCanChangeSellingPrice; set => Set(ref _isInvCanChangeSellingPrice, value); }
     }
 
     public partial class JournalEntity : BaseEntity
@@ -234,550 +232,546 @@ namespace Palladium.Entities.PointOfSale
     public partial class ListItem : BaseEntity
     {
         private string _item;
-        public string Item { get { return _item; } set { _item = value; OnPropertyChanged(nameof(Item)); } }
+        public string Item { get => _item; set => Set(ref _item, value); }
     }
 
     public partial class LoadOptionalFieldNamesEntity : BaseEntity
     {
         private string _recDoc9;
-        public string RecDoc9 { get { return _recDoc9; } set { _recDoc9 = value; OnPropertyChanged(nameof(RecDoc9)); } }
+        public string RecDoc9 { get => _recDoc9; set => Set(ref _recDoc9, value); }
         private string _recDoc1;
-        public string RecDoc1 { get { return _recDoc1; } set { _recDoc1 = value; OnPropertyChanged(nameof(RecDoc1)); } }
+        public string RecDoc1 { get => _recDoc1; set => Set(ref _recDoc1, value); }
         private string _recDoc2;
-        public string RecDoc2 { get { return _recDoc2; } set { _recDoc2 = value; OnPropertyChanged(nameof(RecDoc2)); } }
+        public string RecDoc2 { get => _recDoc2; set => Set(ref _recDoc2, value); }
         private string _recDoc3;
-        public string RecDoc3 { get { return _recDoc3; } set { _recDoc3 = value; OnPropertyChanged(nameof(RecDoc3)); } }
+        public string RecDoc3 { get => _recDoc3; set => Set(ref _recDoc3, value); }
         private string _recDoc4;
-        public string RecDoc4 { get { return _recDoc4; } set { _recDoc4 = value; OnPropertyChanged(nameof(RecDoc4)); } }
+        public string RecDoc4 { get => _recDoc4; set => Set(ref _recDoc4, value); }
         private string _recDoc5;
-        public string RecDoc5 { get { return _recDoc5; } set { _recDoc5 = value; OnPropertyChanged(nameof(RecDoc5)); } }
+        public string RecDoc5 { get => _recDoc5; set => Set(ref _recDoc5, value); }
         private string _recDoc6;
-        public string RecDoc6 { get { return _recDoc6; } set { _recDoc6 = value; OnPropertyChanged(nameof(RecDoc6)); } }
+        public string RecDoc6 { get => _recDoc6; set => Set(ref _recDoc6, value); }
         private string _recDoc7;
-        public string RecDoc7 { get { return _recDoc7; } set { _recDoc7 = value; OnPropertyChanged(nameof(RecDoc7)); } }
+        public string RecDoc7 { get => _recDoc7; set => Set(ref _recDoc7, value); }
         private string _recDoc8;
-        public string RecDoc8 { get { return _recDoc8; } set { _recDoc8 = value; OnPropertyChanged(nameof(RecDoc8)); } }
+        public string RecDoc8 { get => _recDoc8; set => Set(ref _recDoc8, value); }
         private string _recDoc10;
-        public string RecDoc10 { get { return _recDoc10; } set { _recDoc10 = value; OnPropertyChanged(nameof(RecDoc10)); } }
+        public string RecDoc10 { get => _recDoc10; set => Set(ref _recDoc10, value); }
         private string _recDoc11;
-        public string RecDoc11 { get { return _recDoc11; } set { _recDoc11 = value; OnPropertyChanged(nameof(RecDoc11)); } }
+        public string RecDoc11 { get => _recDoc11; set => Set(ref _recDoc11, value); }
         private string _recDoc12;
-        public string RecDoc12 { get { return _recDoc12; } set { _recDoc12 = value; OnPropertyChanged(nameof(RecDoc12)); } }
+        public string RecDoc12 { get => _recDoc12; set => Set(ref _recDoc12, value); }
         private string _recDoc13;
-        public string RecDoc13 { get { return _recDoc13; } set { _recDoc13 = value; OnPropertyChanged(nameof(RecDoc13)); } }
+        public string RecDoc13 { get => _recDoc13; set => Set(ref _recDoc13, value); }
         private string _recDoc14;
-        public string RecDoc14 { get { return _recDoc14; } set { _recDoc14 = value; OnPropertyChanged(nameof(RecDoc14)); } }
+        public string RecDoc14 { get => _recDoc14; set => Set(ref _recDoc14, value); }
         private bool _isRecDoc1;
-        public bool IsRecDoc1 { get { return _isRecDoc1; } set { _isRecDoc1 = value; OnPropertyChanged(nameof(IsRecDoc1)); } }
+        public bool IsRecDoc1 { get => _isRecDoc1; set => Set(ref _isRecDoc1, value); }
         private bool _isRecDoc2;
-        public bool IsRecDoc2 { get { return _isRecDoc2; } set { _isRecDoc2 = value; OnPropertyChanged(nameof(IsRecDoc2)); } }
+        public bool IsRecDoc2 { get => _isRecDoc2; set => Set(ref _isRecDoc2, value); }
         private bool _isRecDoc3;
-        public bool IsRecDoc3 { get { return _isRecDoc3; } set { _isRecDoc3 = value; OnPropertyChanged(nameof(IsRecDoc3)); } }
+        public bool IsRecDoc3 { get => _isRecDoc3; set => Set(ref _isRecDoc3, value); }
         private bool _isRecDoc4;
-        public bool IsRecDoc4 { get { return _isRecDoc4; } set { _isRecDoc4 = value; OnPropertyChanged(nameof(IsRecDoc4)); } }
+        public bool IsRecDoc4 { get => _isRecDoc4; set => Set(ref _isRecDoc4, value); }
         private bool _isRecDoc5;
-        public bool IsRecDoc5 { get { return _isRecDoc5; } set { _isRecDoc5 = value; OnPropertyChanged(nameof(IsRecDoc5)); } }
+        public bool IsRecDoc5 { get => _isRecDoc5; set => Set(ref _isRecDoc5, value); }
         private bool _isRecDoc6;
-        public bool IsRecDoc6 { get { return _isRecDoc6; } set { _isRecDoc6 = value; OnPropertyChanged(nameof(IsRecDoc6)); } }
+        public bool IsRecDoc6 { get => _isRecDoc6; set => Set(ref _isRecDoc6, value); }
         private bool _isRecDoc7;
-        public bool IsRecDoc7 { get { return _isRecDoc7; } set { _isRecDoc7 = value; OnPropertyChanged(nameof(IsRecDoc7)); } }
+        public bool IsRecDoc7 { get => _isRecDoc7; set => Set(ref _isRecDoc7, value); }
         private bool _isRecDoc8;
-        public bool IsRecDoc8 { get { return _isRecDoc8; } set { _isRecDoc8 = value; OnPropertyChanged(nameof(IsRecDoc8)); } }
+        public bool IsRecDoc8 { get => _isRecDoc8; set => Set(ref _isRecDoc8, value); }
         private bool _isRecDoc9;
-        public bool IsRecDoc9 { get { return _isRecDoc9; } set { _isRecDoc9 = value; OnPropertyChanged(nameof(IsRecDoc9)); } }
+        public bool IsRecDoc9 { get => _isRecDoc9; set => Set(ref _isRecDoc9, value); }
         private bool _isRecDoc10;
-        public bool IsRecDoc10 { get { return _isRecDoc10; } set { _isRecDoc10 = value; OnPropertyChanged(nameof(IsRecDoc10)); } }
+        public bool IsRecDoc10 { get => _isRecDoc10; set => Set(ref _isRecDoc10, value); }
         private bool _isRecDoc11;
-        public bool IsRecDoc11 { get { return _isRecDoc11; } set { _isRecDoc11 = value; OnPropertyChanged(nameof(IsRecDoc11)); } }
+        public bool IsRecDoc11 { get => _isRecDoc11; set => Set(ref _isRecDoc11, value); }
         private bool _isRecDoc12;
-        public bool IsRecDoc12 { get { return _isRecDoc12; } set { _isRecDoc12 = value; OnPropertyChanged(nameof(IsRecDoc12)); } }
+        public bool IsRecDoc12 { get => _isRecDoc12; set => Set(ref _isRecDoc12, value); }
         private bool _isRecDoc13;
-        public bool IsRecDoc13 { get { return _isRecDoc13; } set { _isRecDoc13 = value; OnPropertyChanged(nameof(IsRecDoc13)); } }
+        public bool IsRecDoc13 { get => _isRecDoc13; set => Set(ref _isRecDoc13, value); }
         private bool _isRecDoc14;
-        public bool IsRecDoc14 { get { return _isRecDoc14; } set { _isRecDoc14 = value; OnPropertyChanged(nameof(IsRecDoc14)); } }
+        public bool IsRecDoc14 { get => _isRecDoc14; set => Set(ref _isRecDoc14, value); }
     }
 
     public partial class NextDocNumbersPosSalesEntity : BaseEntity
     {
         private long _nextOrderNumber;
-        public long NextOrderNumber { get { return _nextOrderNumber; } set { _nextOrderNumber = value; OnPropertyChanged(nameof(NextOrderNumber)); } }
+        public long NextOrderNumber { get => _nextOrderNumber; set => Set(ref _nextOrderNumber, value); }
         private long _nextQuoteNumber;
-        public long NextQuoteNumber { get { return _nextQuoteNumber; } set { _nextQuoteNumber = value; OnPropertyChanged(nameof(NextQuoteNumber)); } }
+        public long NextQuoteNumber { get => _nextQuoteNumber; set => Set(ref _nextQuoteNumber, value); }
         private long _nextLBNumber;
-        public long NextLBNumber { get { return _nextLBNumber; } set { _nextLBNumber = value; OnPropertyChanged(nameof(NextLBNumber)); } }
+        public long NextLBNumber { get => _nextLBNumber; set => Set(ref _nextLBNumber, value); }
         private long _nextInvoiceNumber;
-        public long NextInvoiceNumber { get { return _nextInvoiceNumber; } set { _nextInvoiceNumber = value; OnPropertyChanged(nameof(NextInvoiceNumber)); } }
+        public long NextInvoiceNumber { get => _nextInvoiceNumber; set => Set(ref _nextInvoiceNumber, value); }
         private long _nextCNNumber;
-        public long NextCNNumber { get { return _nextCNNumber; } set { _nextCNNumber = value; OnPropertyChanged(nameof(NextCNNumber)); } }
+        public long NextCNNumber { get => _nextCNNumber; set => Set(ref _nextCNNumber, value); }
         private long _nextRCNumber;
-        public long NextRCNumber { get { return _nextRCNumber; } set { _nextRCNumber = value; OnPropertyChanged(nameof(NextRCNumber)); } }
+        public long NextRCNumber { get => _nextRCNumber; set => Set(ref _nextRCNumber, value); }
     }
 
     public partial class OfflineCustomerDTEntity : BaseEntity
     {
         private ObservableCollection<CustomerEntity> _customerData;
-        public ObservableCollection<CustomerEntity> CustomerData { get { return _customerData; } set { _customerData = value; OnPropertyChanged(nameof(CustomerData)); } }
+        public ObservableCollection<CustomerEntity> CustomerData { get => _customerData; set => Set(ref _customerData, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
     }
 
     public partial class OfflineDrawersDTEntity : BaseEntity
     {
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _drawerData;
-        public string DrawerData { get { return _drawerData; } set { _drawerData = value; OnPropertyChanged(nameof(DrawerData)); } }
+        public string DrawerData { get => _drawerData; set => Set(ref _drawerData, value); }
         private string _drawerActionType;
-        public string DrawerActionType { get { return _drawerActionType; } set { _drawerActionType = value; OnPropertyChanged(nameof(DrawerActionType)); } }
+        public string DrawerActionType { get => _drawerActionType; set => Set(ref _drawerActionType, value); }
     }
 
     public partial class OfflineReceiptsDTEntity : BaseEntity
     {
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _receiptsData;
-        public string ReceiptsData { get { return _receiptsData; } set { _receiptsData = value; OnPropertyChanged(nameof(ReceiptsData)); } }
+        public string ReceiptsData { get => _receiptsData; set => Set(ref _receiptsData, value); }
         private string _receiptActionType;
-        public string ReceiptActionType { get { return _receiptActionType; } set { _receiptActionType = value; OnPropertyChanged(nameof(ReceiptActionType)); } }
+        public string ReceiptActionType { get => _receiptActionType; set => Set(ref _receiptActionType, value); }
     }
 
     public partial class POSCloseDrawerHelperEntity : BaseEntity
     {
         private string _drawerName;
-        public string DrawerName { get { return _drawerName; } set { _drawerName = value; OnPropertyChanged(nameof(DrawerName)); } }
+        public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private ObservableCollection<DepositSlipsDEntity> _cashTabData;
-        public ObservableCollection<DepositSlipsDEntity> CashTabData { get { return _cashTabData; } set { _cashTabData = value; OnPropertyChanged(nameof(CashTabData)); } }
+        public ObservableCollection<DepositSlipsDEntity> CashTabData { get => _cashTabData; set => Set(ref _cashTabData, value); }
         private ObservableCollection<TenderTypesEntity> _tenderTypesEntities;
-        public ObservableCollection<TenderTypesEntity> TenderTypesEntities { get { return _tenderTypesEntities; } set { _tenderTypesEntities = value; OnPropertyChanged(nameof(TenderTypesEntities)); } }
+        public ObservableCollection<TenderTypesEntity> TenderTypesEntities { get => _tenderTypesEntities; set => Set(ref _tenderTypesEntities, value); }
         private string _reasonNotesText;
-        public string ReasonNotesText { get { return _reasonNotesText; } set { _reasonNotesText = value; OnPropertyChanged(nameof(ReasonNotesText)); } }
+        public string ReasonNotesText { get => _reasonNotesText; set => Set(ref _reasonNotesText, value); }
         private decimal _openBal;
-        public decimal OpenBal { get { return _openBal; } set { _openBal = value; OnPropertyChanged(nameof(OpenBal)); } }
+        public decimal OpenBal { get => _openBal; set => Set(ref _openBal, value); }
         private string _selectedCashTenderType;
-        public string SelectedCashTenderType { get { return _selectedCashTenderType; } set { _selectedCashTenderType = value; OnPropertyChanged(nameof(SelectedCashTenderType)); } }
+        public string SelectedCashTenderType { get => _selectedCashTenderType; set => Set(ref _selectedCashTenderType, value); }
         private decimal _pettyCash;
-        public decimal PettyCash { get { return _pettyCash; } set { _pettyCash = value; OnPropertyChanged(nameof(PettyCash)); } }
+        public decimal PettyCash { get => _pettyCash; set => Set(ref _pettyCash, value); }
         private string _closedUser;
-        public string ClosedUser { get { return _closedUser; } set { _closedUser = value; OnPropertyChanged(nameof(ClosedUser)); } }
+        public string ClosedUser { get => _closedUser; set => Set(ref _closedUser, value); }
     }
 
     public partial class POSDrTenderTypesEntity : BaseEntity
     {
         private string _tenderTypeName;
-        public string TenderTypeName { get { return _tenderTypeName; } set { _tenderTypeName = value; OnPropertyChanged(nameof(TenderTypeName)); } }
+        public string TenderTypeName { get => _tenderTypeName; set => Set(ref _tenderTypeName, value); }
         private string _drawerName;
-        public string DrawerName { get { return _drawerName; } set { _drawerName = value; OnPropertyChanged(nameof(DrawerName)); } }
+        public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private bool _isUsed;
-        public bool IsUsed { get { return _isUsed; } set { _isUsed = value; OnPropertyChanged(nameof(IsUsed)); } }
+        public bool IsUsed { get => _isUsed; set => Set(ref _isUsed, value); }
     }
 
     public partial class POSDrawerEntity : BaseEntity
     {
         private int? _offlineTerminalId;
-        public int? OfflineTerminalId { get { return _offlineTerminalId; } set { _offlineTerminalId = value; OnPropertyChanged(nameof(OfflineTerminalId)); } }
+        public int? OfflineTerminalId { get => _offlineTerminalId; set => Set(ref _offlineTerminalId, value); }
         private string _drawerGroup;
-        public string DrawerGroup { get { return _drawerGroup; } set { _drawerGroup = value; OnPropertyChanged(nameof(DrawerGroup)); } }
+        public string DrawerGroup { get => _drawerGroup; set => Set(ref _drawerGroup, value); }
         private Guid _centerID;
-        public Guid CenterID { get { return _centerID; } set { _centerID = value; OnPropertyChanged(nameof(CenterID)); } }
+        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _pEDID;
-        public string PEDID { get { return _pEDID; } set { _pEDID = value; OnPropertyChanged(nameof(PEDID)); } }
+        public string PEDID { get => _pEDID; set => Set(ref _pEDID, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private string _locName;
-        public string LocName { get { return _locName; } set { _locName = value; OnPropertyChanged(nameof(LocName)); } }
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _drawerName;
-        public string DrawerName { get { return _drawerName; } set { _drawerName = value; OnPropertyChanged(nameof(DrawerName)); } }
+        public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private decimal _pettyCash;
-        public decimal PettyCash { get { return _pettyCash; } set { _pettyCash = value; OnPropertyChanged(nameof(PettyCash)); } }
+        public decimal PettyCash { get => _pettyCash; set => Set(ref _pettyCash, value); }
         private string _overShort;
-        public string OverShort { get { return _overShort; } set { _overShort = value; OnPropertyChanged(nameof(OverShort)); } }
+        public string OverShort { get => _overShort; set => Set(ref _overShort, value); }
         private string _accReceipt;
-        public string AccReceipt { get { return _accReceipt; } set { _accReceipt = value; OnPropertyChanged(nameof(AccReceipt)); } }
+        public string AccReceipt { get => _accReceipt; set => Set(ref _accReceipt, value); }
         private int? _dept;
-        public int? Dept { get { return _dept; } set { _dept = value; OnPropertyChanged(nameof(Dept)); } }
+        public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _department;
-        public string Department { get { return _department; } set { _department = value; OnPropertyChanged(nameof(Department)); } }
+        public string Department { get => _department; set => Set(ref _department, value); }
         private bool _pL_DepartmentsEnabled;
-        public bool PL_DepartmentsEnabled { get { return _pL_DepartmentsEnabled; } set { _pL_DepartmentsEnabled = value; OnPropertyChanged(nameof(PL_DepartmentsEnabled)); } }
+        public bool PL_DepartmentsEnabled { get => _pL_DepartmentsEnabled; set => Set(ref _pL_DepartmentsEnabled, value); }
         private string _pOSDrTenderTypesEntityList;
-        public string pOSDrTenderTypesEntityList { get { return _pOSDrTenderTypesEntityList; } set { _pOSDrTenderTypesEntityList = value; OnPropertyChanged(nameof(pOSDrTenderTypesEntityList)); } }
+        public string pOSDrTenderTypesEntityList { get => _pOSDrTenderTypesEntityList; set => Set(ref _pOSDrTenderTypesEntityList, value); }
     }
 
     public partial class POSDrawerGroupEntity : BaseEntity
     {
         private string _drawerGroup;
-        public string DrawerGroup { get { return _drawerGroup; } set { _drawerGroup = value; OnPropertyChanged(nameof(DrawerGroup)); } }
+        public string DrawerGroup { get => _drawerGroup; set => Set(ref _drawerGroup, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
         private string _oldName;
-        public string OldName { get { return _oldName; } set { _oldName = value; OnPropertyChanged(nameof(OldName)); } }
+        public string OldName { get => _oldName; set => Set(ref _oldName, value); }
     }
 
     public partial class POSDrawerGroupSecEntity : BaseEntity
     {
         private string _drawerGroup;
-        public string DrawerGroup { get { return _drawerGroup; } set { _drawerGroup = value; OnPropertyChanged(nameof(DrawerGroup)); } }
+        public string DrawerGroup { get => _drawerGroup; set => Set(ref _drawerGroup, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
     }
 
     public partial class POSDrawersEntity : BaseEntity
     {
         private string _drawerName;
-        public string DrawerName { get { return _drawerName; } set { _drawerName = value; OnPropertyChanged(nameof(DrawerName)); } }
+        public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private string _statusText;
-        public string StatusText { get { return _statusText; } set { _statusText = value; OnPropertyChanged(nameof(StatusText)); } }
+        public string StatusText { get => _statusText; set => Set(ref _statusText, value); }
         private int? _offlineTerminalId;
-        public int? OfflineTerminalId { get { return _offlineTerminalId; } set { _offlineTerminalId = value; OnPropertyChanged(nameof(OfflineTerminalId)); } }
+        public int? OfflineTerminalId { get => _offlineTerminalId; set => Set(ref _offlineTerminalId, value); }
         private DateTime _sessionDate;
-        public DateTime SessionDate { get { return _sessionDate; } set { _sessionDate = value; OnPropertyChanged(nameof(SessionDate)); } }
+        public DateTime SessionDate { get => _sessionDate; set => Set(ref _sessionDate, value); }
         private Guid _sessionID;
-        public Guid SessionID { get { return _sessionID; } set { _sessionID = value; OnPropertyChanged(nameof(SessionID)); } }
+        public Guid SessionID { get => _sessionID; set => Set(ref _sessionID, value); }
         private decimal _cashBal;
-        public decimal CashBal { get { return _cashBal; } set { _cashBal = value; OnPropertyChanged(nameof(CashBal)); } }
+        public decimal CashBal { get => _cashBal; set => Set(ref _cashBal, value); }
         private decimal _openVal;
-        public decimal OpenVal { get { return _openVal; } set { _openVal = value; OnPropertyChanged(nameof(OpenVal)); } }
+        public decimal OpenVal { get => _openVal; set => Set(ref _openVal, value); }
         private string _assignedUser;
-        public string AssignedUser { get { return _assignedUser; } set { _assignedUser = value; OnPropertyChanged(nameof(AssignedUser)); } }
+        public string AssignedUser { get => _assignedUser; set => Set(ref _assignedUser, value); }
         private string _terminal;
-        public string Terminal { get { return _terminal; } set { _terminal = value; OnPropertyChanged(nameof(Terminal)); } }
+        public string Terminal { get => _terminal; set => Set(ref _terminal, value); }
         private string _totalSales;
-        public string TotalSales { get { return _totalSales; } set { _totalSales = value; OnPropertyChanged(nameof(TotalSales)); } }
+        public string TotalSales { get => _totalSales; set => Set(ref _totalSales, value); }
         private decimal _totalDrops;
-        public decimal TotalDrops { get { return _totalDrops; } set { _totalDrops = value; OnPropertyChanged(nameof(TotalDrops)); } }
+        public decimal TotalDrops { get => _totalDrops; set => Set(ref _totalDrops, value); }
         private bool _isDrawerAssigned;
-        public bool IsDrawerAssigned { get { return _isDrawerAssigned; } set { _isDrawerAssigned = value; OnPropertyChanged(nameof(IsDrawerAssigned)); } }
+        public bool IsDrawerAssigned { get => _isDrawerAssigned; set => Set(ref _isDrawerAssigned, value); }
         private int _profileMenuId;
-        public int ProfileMenuId { get { return _profileMenuId; } set { _profileMenuId = value; OnPropertyChanged(nameof(ProfileMenuId)); } }
+        public int ProfileMenuId { get => _profileMenuId; set => Set(ref _profileMenuId, value); }
         private int _shortcutbarId;
-        public int ShortcutbarId { get { return _shortcutbarId; } set { _shortcutbarId = value; OnPropertyChanged(nameof(ShortcutbarId)); } }
+        public int ShortcutbarId { get => _shortcutbarId; set => Set(ref _shortcutbarId, value); }
         private string _cashTender;
-        public string CashTender { get { return _cashTender; } set { _cashTender = value; OnPropertyChanged(nameof(CashTender)); } }
+        public string CashTender { get => _cashTender; set => Set(ref _cashTender, value); }
         private string _ckBal;
-        public string CkBal { get { return _ckBal; } set { _ckBal = value; OnPropertyChanged(nameof(CkBal)); } }
+        public string CkBal { get => _ckBal; set => Set(ref _ckBal, value); }
         private string _cCBal;
-        public string CCBal { get { return _cCBal; } set { _cCBal = value; OnPropertyChanged(nameof(CCBal)); } }
+        public string CCBal { get => _cCBal; set => Set(ref _cCBal, value); }
         private string _giftCouBal;
-        public string GiftCouBal { get { return _giftCouBal; } set { _giftCouBal = value; OnPropertyChanged(nameof(GiftCouBal)); } }
+        public string GiftCouBal { get => _giftCouBal; set => Set(ref _giftCouBal, value); }
         private string _currentVal;
-        public string CurrentVal { get { return _currentVal; } set { _currentVal = value; OnPropertyChanged(nameof(CurrentVal)); } }
+        public string CurrentVal { get => _currentVal; set => Set(ref _currentVal, value); }
         private string _sessionDateString;
-        public string SessionDateString { get { return _sessionDateString; } set { _sessionDateString = value; OnPropertyChanged(nameof(SessionDateString)); } }
+        public string SessionDateString { get => _sessionDateString; set => Set(ref _sessionDateString, value); }
         private string _totalSalesWithCurrency;
-        public string TotalSalesWithCurrency { get { return _totalSalesWithCurrency; } set { _totalSalesWithCurrency = value; OnPropertyChanged(nameof(TotalSalesWithCurrency)); } }
+        public string TotalSalesWithCurrency { get => _totalSalesWithCurrency; set => Set(ref _totalSalesWithCurrency, value); }
         private string _cashBalWithCurrency;
-        public string CashBalWithCurrency { get { return _cashBalWithCurrency; } set { _cashBalWithCurrency = value; OnPropertyChanged(nameof(CashBalWithCurrency)); } }
+        public string CashBalWithCurrency { get => _cashBalWithCurrency; set => Set(ref _cashBalWithCurrency, value); }
         private string _drawerGroup;
-        public string DrawerGroup { get { return _drawerGroup; } set { _drawerGroup = value; OnPropertyChanged(nameof(DrawerGroup)); } }
+        public string DrawerGroup { get => _drawerGroup; set => Set(ref _drawerGroup, value); }
         private bool _isAllowChangeUsers;
-        public bool IsAllowChangeUsers { get { return _isAllowChangeUsers; } set { _isAllowChangeUsers = value; OnPropertyChanged(nameof(IsAllowChangeUsers)); } }
+        public bool IsAllowChangeUsers { get => _isAllowChangeUsers; set => Set(ref _isAllowChangeUsers, value); }
     }
 
     public partial class POSDrsSplitPmtEntity : BaseEntity
     {
         private string _strPaymentTypeName;
-        public string strPaymentTypeName { get { return _strPaymentTypeName; } set { _strPaymentTypeName = value; OnPropertyChanged(nameof(strPaymentTypeName)); } }
+        public string strPaymentTypeName { get => _strPaymentTypeName; set => Set(ref _strPaymentTypeName, value); }
         private decimal _actual;
-        public decimal Actual { get { return _actual; } set { _actual = value; OnPropertyChanged(nameof(Actual)); } }
+        public decimal Actual { get => _actual; set => Set(ref _actual, value); }
         private decimal _drawerAmount;
-        public decimal DrawerAmount { get { return _drawerAmount; } set { _drawerAmount = value; OnPropertyChanged(nameof(DrawerAmount)); } }
+        public decimal DrawerAmount { get => _drawerAmount; set => Set(ref _drawerAmount, value); }
         private decimal _variance;
-        public decimal Variance { get { return _variance; } set { _variance = value; OnPropertyChanged(nameof(Variance)); } }
+        public decimal Variance { get => _variance; set => Set(ref _variance, value); }
         private bool _isCash;
-        public bool IsCash { get { return _isCash; } set { _isCash = value; OnPropertyChanged(nameof(IsCash)); } }
+        public bool IsCash { get => _isCash; set => Set(ref _isCash, value); }
         private decimal _decExchange;
-        public decimal decExchange { get { return _decExchange; } set { _decExchange = value; OnPropertyChanged(nameof(decExchange)); } }
+        public decimal decExchange { get => _decExchange; set => Set(ref _decExchange, value); }
         private decimal _decTotal;
-        public decimal decTotal { get { return _decTotal; } set { _decTotal = value; OnPropertyChanged(nameof(decTotal)); } }
+        public decimal decTotal { get => _decTotal; set => Set(ref _decTotal, value); }
     }
 
     public partial class POSDrsStatusHelperEnity : BaseEntity
     {
         private string _drawerName;
-        public string DrawerName { get { return _drawerName; } set { _drawerName = value; OnPropertyChanged(nameof(DrawerName)); } }
+        public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private int _pOSDrawerStatus;
-        public int POSDrawerStatus { get { return _pOSDrawerStatus; } set { _pOSDrawerStatus = value; OnPropertyChanged(nameof(POSDrawerStatus)); } }
+        public int POSDrawerStatus { get => _pOSDrawerStatus; set => Set(ref _pOSDrawerStatus, value); }
         private string _pOSDrawerSessionID;
-        public string POSDrawerSessionID { get { return _pOSDrawerSessionID; } set { _pOSDrawerSessionID = value; OnPropertyChanged(nameof(POSDrawerSessionID)); } }
+        public string POSDrawerSessionID { get => _pOSDrawerSessionID; set => Set(ref _pOSDrawerSessionID, value); }
         private string _terminal;
-        public string Terminal { get { return _terminal; } set { _terminal = value; OnPropertyChanged(nameof(Terminal)); } }
-        private string _jSONSerilaize;
-        public string JSONSerilaize { get { return _jSONSerilaize; } set { _jSONSerilaize = value; OnPropertyChanged(nameof(JSONSerilaize)); } }
+        public string Terminal { get => _terminal; set => Set(ref _terminal, value); }
     }
 
     public partial class POSOptionsEntity : BaseEntity
     {
         private bool _isAutoPrint;
-        public bool IsAutoPrint { get { return _isAutoPrint; } set { _isAutoPrint = value; OnPropertyChanged(nameof(IsAutoPrint)); } }
+        public bool IsAutoPrint { get => _isAutoPrint; set => Set(ref _isAutoPrint, value); }
         private bool _isAllowDisc;
-        public bool IsAllowDisc { get { return _isAllowDisc; } set { _isAllowDisc = value; OnPropertyChanged(nameof(IsAllowDisc)); } }
+        public bool IsAllowDisc { get => _isAllowDisc; set => Set(ref _isAllowDisc, value); }
         private bool _isAllowAcctSales;
-        public bool IsAllowAcctSales { get { return _isAllowAcctSales; } set { _isAllowAcctSales = value; OnPropertyChanged(nameof(IsAllowAcctSales)); } }
+        public bool IsAllowAcctSales { get => _isAllowAcctSales; set => Set(ref _isAllowAcctSales, value); }
         private bool _isAllowReturns;
-        public bool IsAllowReturns { get { return _isAllowReturns; } set { _isAllowReturns = value; OnPropertyChanged(nameof(IsAllowReturns)); } }
+        public bool IsAllowReturns { get => _isAllowReturns; set => Set(ref _isAllowReturns, value); }
         private bool _isAllowVoids;
-        public bool IsAllowVoids { get { return _isAllowVoids; } set { _isAllowVoids = value; OnPropertyChanged(nameof(IsAllowVoids)); } }
+        public bool IsAllowVoids { get => _isAllowVoids; set => Set(ref _isAllowVoids, value); }
         private bool _isAllowPayouts;
-        public bool IsAllowPayouts { get { return _isAllowPayouts; } set { _isAllowPayouts = value; OnPropertyChanged(nameof(IsAllowPayouts)); } }
+        public bool IsAllowPayouts { get => _isAllowPayouts; set => Set(ref _isAllowPayouts, value); }
         private string _pOSPrcOpts;
-        public string POSPrcOpts { get { return _pOSPrcOpts; } set { _pOSPrcOpts = value; OnPropertyChanged(nameof(POSPrcOpts)); } }
+        public string POSPrcOpts { get => _pOSPrcOpts; set => Set(ref _pOSPrcOpts, value); }
         private bool _isCashMode;
-        public bool IsCashMode { get { return _isCashMode; } set { _isCashMode = value; OnPropertyChanged(nameof(IsCashMode)); } }
+        public bool IsCashMode { get => _isCashMode; set => Set(ref _isCashMode, value); }
         private string _custName;
-        public string CustName { get { return _custName; } set { _custName = value; OnPropertyChanged(nameof(CustName)); } }
+        public string CustName { get => _custName; set => Set(ref _custName, value); }
         private bool _isDropWarn;
-        public bool IsDropWarn { get { return _isDropWarn; } set { _isDropWarn = value; OnPropertyChanged(nameof(IsDropWarn)); } }
+        public bool IsDropWarn { get => _isDropWarn; set => Set(ref _isDropWarn, value); }
         private decimal _dropWarn;
-        public decimal DropWarn { get { return _dropWarn; } set { _dropWarn = value; OnPropertyChanged(nameof(DropWarn)); } }
+        public decimal DropWarn { get => _dropWarn; set => Set(ref _dropWarn, value); }
         private bool _isDropReq;
-        public bool IsDropReq { get { return _isDropReq; } set { _isDropReq = value; OnPropertyChanged(nameof(IsDropReq)); } }
+        public bool IsDropReq { get => _isDropReq; set => Set(ref _isDropReq, value); }
         private decimal _dropReq;
-        public decimal DropReq { get { return _dropReq; } set { _dropReq = value; OnPropertyChanged(nameof(DropReq)); } }
+        public decimal DropReq { get => _dropReq; set => Set(ref _dropReq, value); }
         private bool _isAllowCheque;
-        public bool IsAllowCheque { get { return _isAllowCheque; } set { _isAllowCheque = value; OnPropertyChanged(nameof(IsAllowCheque)); } }
+        public bool IsAllowCheque { get => _isAllowCheque; set => Set(ref _isAllowCheque, value); }
         private bool _isAllowCC;
-        public bool IsAllowCC { get { return _isAllowCC; } set { _isAllowCC = value; OnPropertyChanged(nameof(IsAllowCC)); } }
+        public bool IsAllowCC { get => _isAllowCC; set => Set(ref _isAllowCC, value); }
         private bool _isAllowGC;
-        public bool IsAllowGC { get { return _isAllowGC; } set { _isAllowGC = value; OnPropertyChanged(nameof(IsAllowGC)); } }
+        public bool IsAllowGC { get => _isAllowGC; set => Set(ref _isAllowGC, value); }
         private bool _isEmbeddedEnabled;
-        public bool IsEmbeddedEnabled { get { return _isEmbeddedEnabled; } set { _isEmbeddedEnabled = value; OnPropertyChanged(nameof(IsEmbeddedEnabled)); } }
+        public bool IsEmbeddedEnabled { get => _isEmbeddedEnabled; set => Set(ref _isEmbeddedEnabled, value); }
         private string _embFlag;
-        public string EmbFlag { get { return _embFlag; } set { _embFlag = value; OnPropertyChanged(nameof(EmbFlag)); } }
+        public string EmbFlag { get => _embFlag; set => Set(ref _embFlag, value); }
         private string _embBarSt;
-        public string EmbBarSt { get { return _embBarSt; } set { _embBarSt = value; OnPropertyChanged(nameof(EmbBarSt)); } }
+        public string EmbBarSt { get => _embBarSt; set => Set(ref _embBarSt, value); }
         private int _embBarEnd;
-        public int EmbBarEnd { get { return _embBarEnd; } set { _embBarEnd = value; OnPropertyChanged(nameof(EmbBarEnd)); } }
+        public int EmbBarEnd { get => _embBarEnd; set => Set(ref _embBarEnd, value); }
         private string _embType;
-        public string EmbType { get { return _embType; } set { _embType = value; OnPropertyChanged(nameof(EmbType)); } }
+        public string EmbType { get => _embType; set => Set(ref _embType, value); }
         private string _embQtySt;
-        public string EmbQtySt { get { return _embQtySt; } set { _embQtySt = value; OnPropertyChanged(nameof(EmbQtySt)); } }
+        public string EmbQtySt { get => _embQtySt; set => Set(ref _embQtySt, value); }
         private int _embQtyEnd;
-        public int EmbQtyEnd { get { return _embQtyEnd; } set { _embQtyEnd = value; OnPropertyChanged(nameof(EmbQtyEnd)); } }
+        public int EmbQtyEnd { get => _embQtyEnd; set => Set(ref _embQtyEnd, value); }
         private int _embQtyDec;
-        public int EmbQtyDec { get { return _embQtyDec; } set { _embQtyDec = value; OnPropertyChanged(nameof(EmbQtyDec)); } }
+        public int EmbQtyDec { get => _embQtyDec; set => Set(ref _embQtyDec, value); }
         private string _embPriceSt;
-        public string EmbPriceSt { get { return _embPriceSt; } set { _embPriceSt = value; OnPropertyChanged(nameof(EmbPriceSt)); } }
+        public string EmbPriceSt { get => _embPriceSt; set => Set(ref _embPriceSt, value); }
         private int _embPriceEnd;
-        public int EmbPriceEnd { get { return _embPriceEnd; } set { _embPriceEnd = value; OnPropertyChanged(nameof(EmbPriceEnd)); } }
+        public int EmbPriceEnd { get => _embPriceEnd; set => Set(ref _embPriceEnd, value); }
         private int _embPriceDec;
-        public int EmbPriceDec { get { return _embPriceDec; } set { _embPriceDec = value; OnPropertyChanged(nameof(EmbPriceDec)); } }
+        public int EmbPriceDec { get => _embPriceDec; set => Set(ref _embPriceDec, value); }
         private bool _isDcRounding;
-        public bool IsDcRounding { get { return _isDcRounding; } set { _isDcRounding = value; OnPropertyChanged(nameof(IsDcRounding)); } }
+        public bool IsDcRounding { get => _isDcRounding; set => Set(ref _isDcRounding, value); }
         private decimal _dcRounding;
-        public decimal DcRounding { get { return _dcRounding; } set { _dcRounding = value; OnPropertyChanged(nameof(DcRounding)); } }
+        public decimal DcRounding { get => _dcRounding; set => Set(ref _dcRounding, value); }
         private int _refReq;
-        public int RefReq { get { return _refReq; } set { _refReq = value; OnPropertyChanged(nameof(RefReq)); } }
+        public int RefReq { get => _refReq; set => Set(ref _refReq, value); }
         private int _processingMode;
-        public int ProcessingMode { get { return _processingMode; } set { _processingMode = value; OnPropertyChanged(nameof(ProcessingMode)); } }
+        public int ProcessingMode { get => _processingMode; set => Set(ref _processingMode, value); }
         private int _cNReasonReq;
-        public int CNReasonReq { get { return _cNReasonReq; } set { _cNReasonReq = value; OnPropertyChanged(nameof(CNReasonReq)); } }
+        public int CNReasonReq { get => _cNReasonReq; set => Set(ref _cNReasonReq, value); }
         private bool _isReturnsRequireInvoice;
-        public bool IsReturnsRequireInvoice { get { return _isReturnsRequireInvoice; } set { _isReturnsRequireInvoice = value; OnPropertyChanged(nameof(IsReturnsRequireInvoice)); } }
+        public bool IsReturnsRequireInvoice { get => _isReturnsRequireInvoice; set => Set(ref _isReturnsRequireInvoice, value); }
         private bool _isTouchScreenPOS;
-        public bool IsTouchScreenPOS { get { return _isTouchScreenPOS; } set { _isTouchScreenPOS = value; OnPropertyChanged(nameof(IsTouchScreenPOS)); } }
+        public bool IsTouchScreenPOS { get => _isTouchScreenPOS; set => Set(ref _isTouchScreenPOS, value); }
     }
 
     public partial class POSPayoutEntity : BaseEntity
     {
         private string _vendCode;
-        public string VendCode { get { return _vendCode; } set { _vendCode = value; OnPropertyChanged(nameof(VendCode)); } }
+        public string VendCode { get => _vendCode; set => Set(ref _vendCode, value); }
         private string _vendDesc;
-        public string VendDesc { get { return _vendDesc; } set { _vendDesc = value; OnPropertyChanged(nameof(VendDesc)); } }
+        public string VendDesc { get => _vendDesc; set => Set(ref _vendDesc, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private DateTime _docDate;
-        public DateTime DocDate { get { return _docDate; } set { _docDate = value; OnPropertyChanged(nameof(DocDate)); } }
+        public DateTime DocDate { get => _docDate; set => Set(ref _docDate, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _paymentTypeName;
-        public string PaymentTypeName { get { return _paymentTypeName; } set { _paymentTypeName = value; OnPropertyChanged(nameof(PaymentTypeName)); } }
+        public string PaymentTypeName { get => _paymentTypeName; set => Set(ref _paymentTypeName, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private long _nextPYNumber;
-        public long NextPYNumber { get { return _nextPYNumber; } set { _nextPYNumber = value; OnPropertyChanged(nameof(NextPYNumber)); } }
+        public long NextPYNumber { get => _nextPYNumber; set => Set(ref _nextPYNumber, value); }
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private string _currencyCode;
-        public string CurrencyCode { get { return _currencyCode; } set { _currencyCode = value; OnPropertyChanged(nameof(CurrencyCode)); } }
+        public string CurrencyCode { get => _currencyCode; set => Set(ref _currencyCode, value); }
         private string _account;
-        public string Account { get { return _account; } set { _account = value; OnPropertyChanged(nameof(Account)); } }
+        public string Account { get => _account; set => Set(ref _account, value); }
         private decimal _bankAmount;
-        public decimal BankAmount { get { return _bankAmount; } set { _bankAmount = value; OnPropertyChanged(nameof(BankAmount)); } }
+        public decimal BankAmount { get => _bankAmount; set => Set(ref _bankAmount, value); }
         private string _bankCurrency;
-        public string BankCurrency { get { return _bankCurrency; } set { _bankCurrency = value; OnPropertyChanged(nameof(BankCurrency)); } }
+        public string BankCurrency { get => _bankCurrency; set => Set(ref _bankCurrency, value); }
         private string _gLHelper;
-        public string GLHelper { get { return _gLHelper; } set { _gLHelper = value; OnPropertyChanged(nameof(GLHelper)); } }
+        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
         private string _pOSDrawerSessionID;
-        public string POSDrawerSessionID { get { return _pOSDrawerSessionID; } set { _pOSDrawerSessionID = value; OnPropertyChanged(nameof(POSDrawerSessionID)); } }
+        public string POSDrawerSessionID { get => _pOSDrawerSessionID; set => Set(ref _pOSDrawerSessionID, value); }
         private bool _isForeign;
-        public bool isForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(isForeign)); } }
+        public bool isForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _exchangeValue;
-        public decimal ExchangeValue { get { return _exchangeValue; } set { _exchangeValue = value; OnPropertyChanged(nameof(ExchangeValue)); } }
+        public decimal ExchangeValue { get => _exchangeValue; set => Set(ref _exchangeValue, value); }
         private string _keepOfflineConnectionString;
-        public string KeepOfflineConnectionString { get { return _keepOfflineConnectionString; } set { _keepOfflineConnectionString = value; OnPropertyChanged(nameof(KeepOfflineConnectionString)); } }
+        public string KeepOfflineConnectionString { get => _keepOfflineConnectionString; set => Set(ref _keepOfflineConnectionString, value); }
         private string _pYNumber;
-        public string PYNumber { get { return _pYNumber; } set { _pYNumber = value; OnPropertyChanged(nameof(PYNumber)); } }
+        public string PYNumber { get => _pYNumber; set => Set(ref _pYNumber, value); }
     }
 
     public partial class POSUnAssignedDrawerHelperEntity : BaseEntity
     {
         private string _drawerName;
-        public string DrawerName { get { return _drawerName; } set { _drawerName = value; OnPropertyChanged(nameof(DrawerName)); } }
+        public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private string _unassignedUser;
-        public string UnassignedUser { get { return _unassignedUser; } set { _unassignedUser = value; OnPropertyChanged(nameof(UnassignedUser)); } }
-        private string _jSONSerilaize;
-        public string JSONSerilaize { get { return _jSONSerilaize; } set { _jSONSerilaize = value; OnPropertyChanged(nameof(JSONSerilaize)); } }
+        public string UnassignedUser { get => _unassignedUser; set => Set(ref _unassignedUser, value); }
     }
 
     public partial class POSUnsyncDocumentsEntity : BaseEntity
     {
         private string _syncErrorCode;
-        public string SyncErrorCode { get { return _syncErrorCode; } set { _syncErrorCode = value; OnPropertyChanged(nameof(SyncErrorCode)); } }
+        public string SyncErrorCode { get => _syncErrorCode; set => Set(ref _syncErrorCode, value); }
         private string _requiredAdminAction;
-        public string RequiredAdminAction { get { return _requiredAdminAction; } set { _requiredAdminAction = value; OnPropertyChanged(nameof(RequiredAdminAction)); } }
+        public string RequiredAdminAction { get => _requiredAdminAction; set => Set(ref _requiredAdminAction, value); }
         private string _documentData;
-        public string DocumentData { get { return _documentData; } set { _documentData = value; OnPropertyChanged(nameof(DocumentData)); } }
+        public string DocumentData { get => _documentData; set => Set(ref _documentData, value); }
         private string _syncDocID;
-        public string SyncDocID { get { return _syncDocID; } set { _syncDocID = value; OnPropertyChanged(nameof(SyncDocID)); } }
+        public string SyncDocID { get => _syncDocID; set => Set(ref _syncDocID, value); }
     }
 
     public partial class ProfileEntity : BaseEntity
     {
         private int _profileId;
-        public int ProfileId { get { return _profileId; } set { _profileId = value; OnPropertyChanged(nameof(ProfileId)); } }
+        public int ProfileId { get => _profileId; set => Set(ref _profileId, value); }
         private int _screenGridCol;
-        public int ScreenGridCol { get { return _screenGridCol; } set { _screenGridCol = value; OnPropertyChanged(nameof(ScreenGridCol)); } }
+        public int ScreenGridCol { get => _screenGridCol; set => Set(ref _screenGridCol, value); }
         private int _screenGridRow;
-        public int ScreenGridRow { get { return _screenGridRow; } set { _screenGridRow = value; OnPropertyChanged(nameof(ScreenGridRow)); } }
+        public int ScreenGridRow { get => _screenGridRow; set => Set(ref _screenGridRow, value); }
         private string _screenName;
-        public string ScreenName { get { return _screenName; } set { _screenName = value; OnPropertyChanged(nameof(ScreenName)); } }
+        public string ScreenName { get => _screenName; set => Set(ref _screenName, value); }
         private bool _isShortcutsbar;
-        public bool IsShortcutsbar { get { return _isShortcutsbar; } set { _isShortcutsbar = value; OnPropertyChanged(nameof(IsShortcutsbar)); } }
+        public bool IsShortcutsbar { get => _isShortcutsbar; set => Set(ref _isShortcutsbar, value); }
         private int _fontSize;
-        public int FontSize { get { return _fontSize; } set { _fontSize = value; OnPropertyChanged(nameof(FontSize)); } }
+        public int FontSize { get => _fontSize; set => Set(ref _fontSize, value); }
         private string _fontFamily;
-        public string FontFamily { get { return _fontFamily; } set { _fontFamily = value; OnPropertyChanged(nameof(FontFamily)); } }
+        public string FontFamily { get => _fontFamily; set => Set(ref _fontFamily, value); }
         private string _fontColor;
-        public string FontColor { get { return _fontColor; } set { _fontColor = value; OnPropertyChanged(nameof(FontColor)); } }
+        public string FontColor { get => _fontColor; set => Set(ref _fontColor, value); }
         private string _screenDescription;
-        public string ScreenDescription { get { return _screenDescription; } set { _screenDescription = value; OnPropertyChanged(nameof(ScreenDescription)); } }
+        public string ScreenDescription { get => _screenDescription; set => Set(ref _screenDescription, value); }
         private bool _isDefault;
-        public bool IsDefault { get { return _isDefault; } set { _isDefault = value; OnPropertyChanged(nameof(IsDefault)); } }
+        public bool IsDefault { get => _isDefault; set => Set(ref _isDefault, value); }
         private string _profileImgEntities;
-        public string ProfileImgEntities { get { return _profileImgEntities; } set { _profileImgEntities = value; OnPropertyChanged(nameof(ProfileImgEntities)); } }
+        public string ProfileImgEntities { get => _profileImgEntities; set => Set(ref _profileImgEntities, value); }
     }
 
     public partial class ProfileImgEntity : BaseEntity
     {
         private string _imgData;
-        public string imgData { get { return _imgData; } set { _imgData = value; OnPropertyChanged(nameof(imgData)); } }
+        public string imgData { get => _imgData; set => Set(ref _imgData, value); }
         private long _defaultImage;
-        public long DefaultImage { get { return _defaultImage; } set { _defaultImage = value; OnPropertyChanged(nameof(DefaultImage)); } }
+        public long DefaultImage { get => _defaultImage; set => Set(ref _defaultImage, value); }
         private int _image_ID;
-        public int Image_ID { get { return _image_ID; } set { _image_ID = value; OnPropertyChanged(nameof(Image_ID)); } }
+        public int Image_ID { get => _image_ID; set => Set(ref _image_ID, value); }
     }
 
     public partial class ProfileItemEntity : BaseEntity
     {
         private string _itemID;
-        public string ItemID { get { return _itemID; } set { _itemID = value; OnPropertyChanged(nameof(ItemID)); } }
+        public string ItemID { get => _itemID; set => Set(ref _itemID, value); }
         private bool _isButtonType;
-        public bool IsButtonType { get { return _isButtonType; } set { _isButtonType = value; OnPropertyChanged(nameof(IsButtonType)); } }
+        public bool IsButtonType { get => _isButtonType; set => Set(ref _isButtonType, value); }
         private int _linkProfileID;
-        public int LinkProfileID { get { return _linkProfileID; } set { _linkProfileID = value; OnPropertyChanged(nameof(LinkProfileID)); } }
+        public int LinkProfileID { get => _linkProfileID; set => Set(ref _linkProfileID, value); }
         private string _itemBackground;
-        public string ItemBackground { get { return _itemBackground; } set { _itemBackground = value; OnPropertyChanged(nameof(ItemBackground)); } }
+        public string ItemBackground { get => _itemBackground; set => Set(ref _itemBackground, value); }
         private bool _isImageVisible;
-        public bool IsImageVisible { get { return _isImageVisible; } set { _isImageVisible = value; OnPropertyChanged(nameof(IsImageVisible)); } }
+        public bool IsImageVisible { get => _isImageVisible; set => Set(ref _isImageVisible, value); }
         private string _itemShape;
-        public string ItemShape { get { return _itemShape; } set { _itemShape = value; OnPropertyChanged(nameof(ItemShape)); } }
+        public string ItemShape { get => _itemShape; set => Set(ref _itemShape, value); }
         private string _profileName;
-        public string ProfileName { get { return _profileName; } set { _profileName = value; OnPropertyChanged(nameof(ProfileName)); } }
+        public string ProfileName { get => _profileName; set => Set(ref _profileName, value); }
         private int _itemCol;
-        public int ItemCol { get { return _itemCol; } set { _itemCol = value; OnPropertyChanged(nameof(ItemCol)); } }
+        public int ItemCol { get => _itemCol; set => Set(ref _itemCol, value); }
         private int _itemRow;
-        public int ItemRow { get { return _itemRow; } set { _itemRow = value; OnPropertyChanged(nameof(ItemRow)); } }
+        public int ItemRow { get => _itemRow; set => Set(ref _itemRow, value); }
         private int _itemColSpan;
-        public int ItemColSpan { get { return _itemColSpan; } set { _itemColSpan = value; OnPropertyChanged(nameof(ItemColSpan)); } }
+        public int ItemColSpan { get => _itemColSpan; set => Set(ref _itemColSpan, value); }
         private int _itemRowSpan;
-        public int ItemRowSpan { get { return _itemRowSpan; } set { _itemRowSpan = value; OnPropertyChanged(nameof(ItemRowSpan)); } }
+        public int ItemRowSpan { get => _itemRowSpan; set => Set(ref _itemRowSpan, value); }
         private string _sortByTilesNames;
-        public string SortByTilesNames { get { return _sortByTilesNames; } set { _sortByTilesNames = value; OnPropertyChanged(nameof(SortByTilesNames)); } }
+        public string SortByTilesNames { get => _sortByTilesNames; set => Set(ref _sortByTilesNames, value); }
         private string _itemDescription;
-        public string ItemDescription { get { return _itemDescription; } set { _itemDescription = value; OnPropertyChanged(nameof(ItemDescription)); } }
+        public string ItemDescription { get => _itemDescription; set => Set(ref _itemDescription, value); }
         private int _profileItemID;
-        public int ProfileItemID { get { return _profileItemID; } set { _profileItemID = value; OnPropertyChanged(nameof(ProfileItemID)); } }
+        public int ProfileItemID { get => _profileItemID; set => Set(ref _profileItemID, value); }
         private string _buttonType;
-        public string ButtonType { get { return _buttonType; } set { _buttonType = value; OnPropertyChanged(nameof(ButtonType)); } }
+        public string ButtonType { get => _buttonType; set => Set(ref _buttonType, value); }
         private int _profileID;
-        public int ProfileID { get { return _profileID; } set { _profileID = value; OnPropertyChanged(nameof(ProfileID)); } }
+        public int ProfileID { get => _profileID; set => Set(ref _profileID, value); }
         private int _lineNo;
-        public int LineNo { get { return _lineNo; } set { _lineNo = value; OnPropertyChanged(nameof(LineNo)); } }
+        public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private bool _visible;
-        public bool Visible { get { return _visible; } set { _visible = value; OnPropertyChanged(nameof(Visible)); } }
+        public bool Visible { get => _visible; set => Set(ref _visible, value); }
         private string _colHeading;
-        public string ColHeading { get { return _colHeading; } set { _colHeading = value; OnPropertyChanged(nameof(ColHeading)); } }
+        public string ColHeading { get => _colHeading; set => Set(ref _colHeading, value); }
         private int _colNo;
-        public int ColNo { get { return _colNo; } set { _colNo = value; OnPropertyChanged(nameof(ColNo)); } }
+        public int ColNo { get => _colNo; set => Set(ref _colNo, value); }
         private string _value;
-        public string Value { get { return _value; } set { _value = value; OnPropertyChanged(nameof(Value)); } }
+        public string Value { get => _value; set => Set(ref _value, value); }
     }
 
     public partial class RePrintLastInvoiceEntity : BaseEntity
     {
         private string _docNumber;
-        public string DocNumber { get { return _docNumber; } set { _docNumber = value; OnPropertyChanged(nameof(DocNumber)); } }
+        public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _savingOnCashOnTender;
-        public decimal SavingOnCashOnTender { get { return _savingOnCashOnTender; } set { _savingOnCashOnTender = value; OnPropertyChanged(nameof(SavingOnCashOnTender)); } }
+        public decimal SavingOnCashOnTender { get => _savingOnCashOnTender; set => Set(ref _savingOnCashOnTender, value); }
     }
 
     public partial class SyncDefaultDataTable : BaseEntity
     {
         private string _tableName;
-        public string TableName { get { return _tableName; } set { _tableName = value; OnPropertyChanged(nameof(TableName)); } }
+        public string TableName { get => _tableName; set => Set(ref _tableName, value); }
         private string _tableType;
-        public string TableType { get { return _tableType; } set { _tableType = value; OnPropertyChanged(nameof(TableType)); } }
+        public string TableType { get => _tableType; set => Set(ref _tableType, value); }
     }
 
     public partial class TerminalErrorLogFilesEntity : BaseEntity
     {
         private string _logFile;
-        public string LogFile { get { return _logFile; } set { _logFile = value; OnPropertyChanged(nameof(LogFile)); } }
+        public string LogFile { get => _logFile; set => Set(ref _logFile, value); }
         private DateTime _logDate;
-        public DateTime LogDate { get { return _logDate; } set { _logDate = value; OnPropertyChanged(nameof(LogDate)); } }
+        public DateTime LogDate { get => _logDate; set => Set(ref _logDate, value); }
     }
 
     public partial class TerminalServerConfiguration : BaseEntity
     {
         private string _serverName;
-        public string ServerName { get { return _serverName; } set { _serverName = value; OnPropertyChanged(nameof(ServerName)); } }
+        public string ServerName { get => _serverName; set => Set(ref _serverName, value); }
         private string _database;
-        public string Database { get { return _database; } set { _database = value; OnPropertyChanged(nameof(Database)); } }
+        public string Database { get => _database; set => Set(ref _database, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _password;
-        public string Password { get { return _password; } set { _password = value; OnPropertyChanged(nameof(Password)); } }
+        public string Password { get => _password; set => Set(ref _password, value); }
     }
 
     public partial class TerminalServerListEntity : BaseEntity
     {
         private string _serverName;
-        public string ServerName { get { return _serverName; } set { _serverName = value; OnPropertyChanged(nameof(ServerName)); } }
+        public string ServerName { get => _serverName; set => Set(ref _serverName, value); }
     }
 
     public partial class VendorCurrencyEntity : BaseEntity
     {
         private string _currency;
-        public string Currency { get { return _currency; } set { _currency = value; OnPropertyChanged(nameof(Currency)); } }
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
     }
 }

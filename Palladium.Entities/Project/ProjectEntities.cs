@@ -30,8 +30,8 @@ namespace Palladium.Entities.Project
     public partial class BankBalanceEntity : BaseEntity
     {
         private decimal _bankBalance;
-        public decimal BankBalance { get { return _bankBalance; } set { _bankBalance = value; OnPropertyChanged(nameof(BankBalance)); } }
+        public decimal BankBalance { get => _bankBalance; set => Set(ref _bankBalance, value); }
         private string _currencySymbol;
-        public string CurrencySymbol { get { return _currencySymbol; } set { _currencySymbol = value; OnPropertyChanged(nameof(CurrencySymbol)); } }
+        public string CurrencySymbol { get => _currencySymbol; set => Set(ref _currencySymbol, value); }
     }
 }

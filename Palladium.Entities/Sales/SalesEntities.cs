@@ -30,8 +30,8 @@ namespace Palladium.Entities.Sales
     public partial class InvCatSecCustomEntity : BaseEntity
     {
         private string _catName;
-        public string CatName { get { return _catName; } set { _catName = value; OnPropertyChanged(nameof(CatName)); } }
+        public string CatName { get => _catName; set => Set(ref _catName, value); }
         private string _userName;
-        public string UserName { get { return _userName; } set { _userName = value; OnPropertyChanged(nameof(UserName)); } }
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
     }
 }

@@ -30,154 +30,154 @@ namespace Palladium.Entities.Workshop
     public partial class GridColumnHeader : BaseEntity
     {
         private bool _dataContext;
-        public bool DataContext { get { return _dataContext; } set { _dataContext = value; OnPropertyChanged(nameof(DataContext)); } }
+        public bool DataContext { get => _dataContext; set => Set(ref _dataContext, value); }
     }
 
     public partial class ItemListEntity : BaseEntity
     {
         private string _itemName;
-        public string ItemName { get { return _itemName; } set { _itemName = value; OnPropertyChanged(nameof(ItemName)); } }
+        public string ItemName { get => _itemName; set => Set(ref _itemName, value); }
     }
 
     public partial class OwnerEntity : BaseEntity
     {
         private string _ownerName;
-        public string OwnerName { get { return _ownerName; } set { _ownerName = value; OnPropertyChanged(nameof(OwnerName)); } }
+        public string OwnerName { get => _ownerName; set => Set(ref _ownerName, value); }
         private string _ownerDesc;
-        public string OwnerDesc { get { return _ownerDesc; } set { _ownerDesc = value; OnPropertyChanged(nameof(OwnerDesc)); } }
+        public string OwnerDesc { get => _ownerDesc; set => Set(ref _ownerDesc, value); }
         private string _country;
-        public string Country { get { return _country; } set { _country = value; OnPropertyChanged(nameof(Country)); } }
+        public string Country { get => _country; set => Set(ref _country, value); }
         private string _email;
-        public string Email { get { return _email; } set { _email = value; OnPropertyChanged(nameof(Email)); } }
+        public string Email { get => _email; set => Set(ref _email, value); }
         private string _phone;
-        public string Phone { get { return _phone; } set { _phone = value; OnPropertyChanged(nameof(Phone)); } }
+        public string Phone { get => _phone; set => Set(ref _phone, value); }
         private string _street1;
-        public string Street1 { get { return _street1; } set { _street1 = value; OnPropertyChanged(nameof(Street1)); } }
+        public string Street1 { get => _street1; set => Set(ref _street1, value); }
         private string _street2;
-        public string Street2 { get { return _street2; } set { _street2 = value; OnPropertyChanged(nameof(Street2)); } }
+        public string Street2 { get => _street2; set => Set(ref _street2, value); }
         private string _suburb;
-        public string Suburb { get { return _suburb; } set { _suburb = value; OnPropertyChanged(nameof(Suburb)); } }
+        public string Suburb { get => _suburb; set => Set(ref _suburb, value); }
         private string _city;
-        public string City { get { return _city; } set { _city = value; OnPropertyChanged(nameof(City)); } }
+        public string City { get => _city; set => Set(ref _city, value); }
         private string _province;
-        public string Province { get { return _province; } set { _province = value; OnPropertyChanged(nameof(Province)); } }
+        public string Province { get => _province; set => Set(ref _province, value); }
         private string _postal;
-        public string Postal { get { return _postal; } set { _postal = value; OnPropertyChanged(nameof(Postal)); } }
+        public string Postal { get => _postal; set => Set(ref _postal, value); }
         private bool _inactive;
-        public bool Inactive { get { return _inactive; } set { _inactive = value; OnPropertyChanged(nameof(Inactive)); } }
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private string _mobile;
-        public string Mobile { get { return _mobile; } set { _mobile = value; OnPropertyChanged(nameof(Mobile)); } }
+        public string Mobile { get => _mobile; set => Set(ref _mobile, value); }
         private string _fax;
-        public string Fax { get { return _fax; } set { _fax = value; OnPropertyChanged(nameof(Fax)); } }
+        public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _vatRegNo;
-        public string VatRegNo { get { return _vatRegNo; } set { _vatRegNo = value; OnPropertyChanged(nameof(VatRegNo)); } }
+        public string VatRegNo { get => _vatRegNo; set => Set(ref _vatRegNo, value); }
         private DateTime _dateUpdated;
-        public DateTime DateUpdated { get { return _dateUpdated; } set { _dateUpdated = value; OnPropertyChanged(nameof(DateUpdated)); } }
+        public DateTime DateUpdated { get => _dateUpdated; set => Set(ref _dateUpdated, value); }
     }
 
     public partial class WSJobCostVarianceReportEntity : BaseEntity
     {
         private string _ownerName;
-        public string OwnerName { get { return _ownerName; } set { _ownerName = value; OnPropertyChanged(nameof(OwnerName)); } }
+        public string OwnerName { get => _ownerName; set => Set(ref _ownerName, value); }
         private decimal _estimatedCostF;
-        public decimal EstimatedCostF { get { return _estimatedCostF; } set { _estimatedCostF = value; OnPropertyChanged(nameof(EstimatedCostF)); } }
+        public decimal EstimatedCostF { get => _estimatedCostF; set => Set(ref _estimatedCostF, value); }
         private decimal _actualCostF;
-        public decimal ActualCostF { get { return _actualCostF; } set { _actualCostF = value; OnPropertyChanged(nameof(ActualCostF)); } }
+        public decimal ActualCostF { get => _actualCostF; set => Set(ref _actualCostF, value); }
         private decimal _estimatedCost;
-        public decimal EstimatedCost { get { return _estimatedCost; } set { _estimatedCost = value; OnPropertyChanged(nameof(EstimatedCost)); } }
+        public decimal EstimatedCost { get => _estimatedCost; set => Set(ref _estimatedCost, value); }
         private decimal _actualCost;
-        public decimal ActualCost { get { return _actualCost; } set { _actualCost = value; OnPropertyChanged(nameof(ActualCost)); } }
+        public decimal ActualCost { get => _actualCost; set => Set(ref _actualCost, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
-        public string JobNumber { get { return _jobNumber; } set { _jobNumber = value; OnPropertyChanged(nameof(JobNumber)); } }
+        public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _serviceableItem;
-        public string ServiceableItem { get { return _serviceableItem; } set { _serviceableItem = value; OnPropertyChanged(nameof(ServiceableItem)); } }
+        public string ServiceableItem { get => _serviceableItem; set => Set(ref _serviceableItem, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _customerDescription;
-        public string CustomerDescription { get { return _customerDescription; } set { _customerDescription = value; OnPropertyChanged(nameof(CustomerDescription)); } }
+        public string CustomerDescription { get => _customerDescription; set => Set(ref _customerDescription, value); }
         private string _ownerDesc;
-        public string OwnerDesc { get { return _ownerDesc; } set { _ownerDesc = value; OnPropertyChanged(nameof(OwnerDesc)); } }
+        public string OwnerDesc { get => _ownerDesc; set => Set(ref _ownerDesc, value); }
         private decimal _estimatedQty;
-        public decimal EstimatedQty { get { return _estimatedQty; } set { _estimatedQty = value; OnPropertyChanged(nameof(EstimatedQty)); } }
+        public decimal EstimatedQty { get => _estimatedQty; set => Set(ref _estimatedQty, value); }
         private decimal _actualQty;
-        public decimal ActualQty { get { return _actualQty; } set { _actualQty = value; OnPropertyChanged(nameof(ActualQty)); } }
+        public decimal ActualQty { get => _actualQty; set => Set(ref _actualQty, value); }
         private string _serviceableItemDescription;
-        public string ServiceableItemDescription { get { return _serviceableItemDescription; } set { _serviceableItemDescription = value; OnPropertyChanged(nameof(ServiceableItemDescription)); } }
+        public string ServiceableItemDescription { get => _serviceableItemDescription; set => Set(ref _serviceableItemDescription, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private string _partDescription;
-        public string PartDescription { get { return _partDescription; } set { _partDescription = value; OnPropertyChanged(nameof(PartDescription)); } }
+        public string PartDescription { get => _partDescription; set => Set(ref _partDescription, value); }
         private string _location;
-        public string Location { get { return _location; } set { _location = value; OnPropertyChanged(nameof(Location)); } }
+        public string Location { get => _location; set => Set(ref _location, value); }
         private bool _isForeign;
-        public bool IsForeign { get { return _isForeign; } set { _isForeign = value; OnPropertyChanged(nameof(IsForeign)); } }
+        public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
     }
 
     public partial class WSJobHistoryReportEntity : BaseEntity
     {
         private string _serviceableItemDescription;
-        public string ServiceableItemDescription { get { return _serviceableItemDescription; } set { _serviceableItemDescription = value; OnPropertyChanged(nameof(ServiceableItemDescription)); } }
+        public string ServiceableItemDescription { get => _serviceableItemDescription; set => Set(ref _serviceableItemDescription, value); }
         private string _ownerName;
-        public string OwnerName { get { return _ownerName; } set { _ownerName = value; OnPropertyChanged(nameof(OwnerName)); } }
+        public string OwnerName { get => _ownerName; set => Set(ref _ownerName, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
-        public string JobNumber { get { return _jobNumber; } set { _jobNumber = value; OnPropertyChanged(nameof(JobNumber)); } }
+        public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _serviceableItemName;
-        public string ServiceableItemName { get { return _serviceableItemName; } set { _serviceableItemName = value; OnPropertyChanged(nameof(ServiceableItemName)); } }
+        public string ServiceableItemName { get => _serviceableItemName; set => Set(ref _serviceableItemName, value); }
         private string _jobTemplateCode;
-        public string JobTemplateCode { get { return _jobTemplateCode; } set { _jobTemplateCode = value; OnPropertyChanged(nameof(JobTemplateCode)); } }
+        public string JobTemplateCode { get => _jobTemplateCode; set => Set(ref _jobTemplateCode, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _addInfo;
-        public string AddInfo { get { return _addInfo; } set { _addInfo = value; OnPropertyChanged(nameof(AddInfo)); } }
+        public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _customerDesc;
-        public string CustomerDesc { get { return _customerDesc; } set { _customerDesc = value; OnPropertyChanged(nameof(CustomerDesc)); } }
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
         private string _ownerDesc;
-        public string OwnerDesc { get { return _ownerDesc; } set { _ownerDesc = value; OnPropertyChanged(nameof(OwnerDesc)); } }
+        public string OwnerDesc { get => _ownerDesc; set => Set(ref _ownerDesc, value); }
         private decimal _total;
-        public decimal Total { get { return _total; } set { _total = value; OnPropertyChanged(nameof(Total)); } }
+        public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _partDesc;
-        public string PartDesc { get { return _partDesc; } set { _partDesc = value; OnPropertyChanged(nameof(PartDesc)); } }
+        public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private decimal _amountExcl;
-        public decimal AmountExcl { get { return _amountExcl; } set { _amountExcl = value; OnPropertyChanged(nameof(AmountExcl)); } }
+        public decimal AmountExcl { get => _amountExcl; set => Set(ref _amountExcl, value); }
         private decimal _tax;
-        public decimal Tax { get { return _tax; } set { _tax = value; OnPropertyChanged(nameof(Tax)); } }
+        public decimal Tax { get => _tax; set => Set(ref _tax, value); }
         private decimal _amountIncl;
-        public decimal AmountIncl { get { return _amountIncl; } set { _amountIncl = value; OnPropertyChanged(nameof(AmountIncl)); } }
+        public decimal AmountIncl { get => _amountIncl; set => Set(ref _amountIncl, value); }
     }
 
     public partial class WSJobProfitabilityReportEntity : BaseEntity
     {
         private decimal _revenue;
-        public decimal Revenue { get { return _revenue; } set { _revenue = value; OnPropertyChanged(nameof(Revenue)); } }
+        public decimal Revenue { get => _revenue; set => Set(ref _revenue, value); }
         private decimal _cost;
-        public decimal Cost { get { return _cost; } set { _cost = value; OnPropertyChanged(nameof(Cost)); } }
+        public decimal Cost { get => _cost; set => Set(ref _cost, value); }
         private decimal _qty;
-        public decimal Qty { get { return _qty; } set { _qty = value; OnPropertyChanged(nameof(Qty)); } }
+        public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _ownerName;
-        public string OwnerName { get { return _ownerName; } set { _ownerName = value; OnPropertyChanged(nameof(OwnerName)); } }
+        public string OwnerName { get => _ownerName; set => Set(ref _ownerName, value); }
         private DateTime? _journalDate;
-        public DateTime? JournalDate { get { return _journalDate; } set { _journalDate = value; OnPropertyChanged(nameof(JournalDate)); } }
+        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
-        public string JobNumber { get { return _jobNumber; } set { _jobNumber = value; OnPropertyChanged(nameof(JobNumber)); } }
+        public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _serviceableItemCode;
-        public string ServiceableItemCode { get { return _serviceableItemCode; } set { _serviceableItemCode = value; OnPropertyChanged(nameof(ServiceableItemCode)); } }
+        public string ServiceableItemCode { get => _serviceableItemCode; set => Set(ref _serviceableItemCode, value); }
         private string _customerCode;
-        public string CustomerCode { get { return _customerCode; } set { _customerCode = value; OnPropertyChanged(nameof(CustomerCode)); } }
+        public string CustomerCode { get => _customerCode; set => Set(ref _customerCode, value); }
         private string _customerDesc;
-        public string CustomerDesc { get { return _customerDesc; } set { _customerDesc = value; OnPropertyChanged(nameof(CustomerDesc)); } }
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
         private string _ownerDesc;
-        public string OwnerDesc { get { return _ownerDesc; } set { _ownerDesc = value; OnPropertyChanged(nameof(OwnerDesc)); } }
+        public string OwnerDesc { get => _ownerDesc; set => Set(ref _ownerDesc, value); }
         private string _partNumber;
-        public string PartNumber { get { return _partNumber; } set { _partNumber = value; OnPropertyChanged(nameof(PartNumber)); } }
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
 }

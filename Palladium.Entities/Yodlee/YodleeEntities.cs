@@ -30,69 +30,69 @@ namespace Palladium.Entities.Yodlee
     public partial class BankConfigurationEntity : BaseEntity
     {
         private string _palladiumBankAccount;
-        public string PalladiumBankAccount { get { return _palladiumBankAccount; } set { _palladiumBankAccount = value; OnPropertyChanged(nameof(PalladiumBankAccount)); } }
+        public string PalladiumBankAccount { get => _palladiumBankAccount; set => Set(ref _palladiumBankAccount, value); }
         private string _providerAccountId;
-        public string ProviderAccountId { get { return _providerAccountId; } set { _providerAccountId = value; OnPropertyChanged(nameof(ProviderAccountId)); } }
+        public string ProviderAccountId { get => _providerAccountId; set => Set(ref _providerAccountId, value); }
         private string _accountId;
-        public string AccountId { get { return _accountId; } set { _accountId = value; OnPropertyChanged(nameof(AccountId)); } }
+        public string AccountId { get => _accountId; set => Set(ref _accountId, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private string _accountNumber;
-        public string AccountNumber { get { return _accountNumber; } set { _accountNumber = value; OnPropertyChanged(nameof(AccountNumber)); } }
+        public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private bool _inactiveAccount;
-        public bool InactiveAccount { get { return _inactiveAccount; } set { _inactiveAccount = value; OnPropertyChanged(nameof(InactiveAccount)); } }
+        public bool InactiveAccount { get => _inactiveAccount; set => Set(ref _inactiveAccount, value); }
         private int _idBank;
-        public int IdBank { get { return _idBank; } set { _idBank = value; OnPropertyChanged(nameof(IdBank)); } }
+        public int IdBank { get => _idBank; set => Set(ref _idBank, value); }
         private DateTime? _lastStatementDate;
-        public DateTime? LastStatementDate { get { return _lastStatementDate; } set { _lastStatementDate = value; OnPropertyChanged(nameof(LastStatementDate)); } }
+        public DateTime? LastStatementDate { get => _lastStatementDate; set => Set(ref _lastStatementDate, value); }
         private DateTime? _firstImportDate;
-        public DateTime? FirstImportDate { get { return _firstImportDate; } set { _firstImportDate = value; OnPropertyChanged(nameof(FirstImportDate)); } }
+        public DateTime? FirstImportDate { get => _firstImportDate; set => Set(ref _firstImportDate, value); }
         private string _bankName;
-        public string BankName { get { return _bankName; } set { _bankName = value; OnPropertyChanged(nameof(BankName)); } }
+        public string BankName { get => _bankName; set => Set(ref _bankName, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _countryISOCode;
-        public string CountryISOCode { get { return _countryISOCode; } set { _countryISOCode = value; OnPropertyChanged(nameof(CountryISOCode)); } }
+        public string CountryISOCode { get => _countryISOCode; set => Set(ref _countryISOCode, value); }
     }
 
     public partial class BankEntity : BaseEntity
     {
         private string _bankId;
-        public string BankId { get { return _bankId; } set { _bankId = value; OnPropertyChanged(nameof(BankId)); } }
+        public string BankId { get => _bankId; set => Set(ref _bankId, value); }
         private string _bankName;
-        public string BankName { get { return _bankName; } set { _bankName = value; OnPropertyChanged(nameof(BankName)); } }
+        public string BankName { get => _bankName; set => Set(ref _bankName, value); }
         private string _countryISOCode;
-        public string CountryISOCode { get { return _countryISOCode; } set { _countryISOCode = value; OnPropertyChanged(nameof(CountryISOCode)); } }
+        public string CountryISOCode { get => _countryISOCode; set => Set(ref _countryISOCode, value); }
         private bool _isHome;
-        public bool IsHome { get { return _isHome; } set { _isHome = value; OnPropertyChanged(nameof(IsHome)); } }
+        public bool IsHome { get => _isHome; set => Set(ref _isHome, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
     }
 
     public partial class StatementImportEntity : BaseEntity
     {
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private bool _isChecked;
-        public bool IsChecked { get { return _isChecked; } set { _isChecked = value; OnPropertyChanged(nameof(IsChecked)); } }
+        public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
         private DateTime _transactionDate;
-        public DateTime TransactionDate { get { return _transactionDate; } set { _transactionDate = value; OnPropertyChanged(nameof(TransactionDate)); } }
+        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private string _statementDescription;
-        public string StatementDescription { get { return _statementDescription; } set { _statementDescription = value; OnPropertyChanged(nameof(StatementDescription)); } }
+        public string StatementDescription { get => _statementDescription; set => Set(ref _statementDescription, value); }
         private DateTime _retrivedDate;
-        public DateTime RetrivedDate { get { return _retrivedDate; } set { _retrivedDate = value; OnPropertyChanged(nameof(RetrivedDate)); } }
+        public DateTime RetrivedDate { get => _retrivedDate; set => Set(ref _retrivedDate, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private decimal _runningBalance;
-        public decimal RunningBalance { get { return _runningBalance; } set { _runningBalance = value; OnPropertyChanged(nameof(RunningBalance)); } }
+        public decimal RunningBalance { get => _runningBalance; set => Set(ref _runningBalance, value); }
         private long _id;
-        public long Id { get { return _id; } set { _id = value; OnPropertyChanged(nameof(Id)); } }
+        public long Id { get => _id; set => Set(ref _id, value); }
         private int _bankId;
-        public int bankId { get { return _bankId; } set { _bankId = value; OnPropertyChanged(nameof(bankId)); } }
+        public int bankId { get => _bankId; set => Set(ref _bankId, value); }
         private string _accountId;
-        public string AccountId { get { return _accountId; } set { _accountId = value; OnPropertyChanged(nameof(AccountId)); } }
+        public string AccountId { get => _accountId; set => Set(ref _accountId, value); }
     }
 
     public partial class TransactionTypeEntity : BaseEntity
@@ -102,56 +102,56 @@ namespace Palladium.Entities.Yodlee
     public partial class YodleeDatasetAdditionalStatuses : BaseEntity
     {
         private string _uNKNOWN;
-        public string UNKNOWN { get { return _uNKNOWN; } set { _uNKNOWN = value; OnPropertyChanged(nameof(UNKNOWN)); } }
+        public string UNKNOWN { get => _uNKNOWN; set => Set(ref _uNKNOWN, value); }
         private string _nONE;
-        public string NONE { get { return _nONE; } set { _nONE = value; OnPropertyChanged(nameof(NONE)); } }
+        public string NONE { get => _nONE; set => Set(ref _nONE, value); }
         private string _aCCOUNT_SUMMARY_NOT_AVAILABLE;
-        public string ACCOUNT_SUMMARY_NOT_AVAILABLE { get { return _aCCOUNT_SUMMARY_NOT_AVAILABLE; } set { _aCCOUNT_SUMMARY_NOT_AVAILABLE = value; OnPropertyChanged(nameof(ACCOUNT_SUMMARY_NOT_AVAILABLE)); } }
+        public string ACCOUNT_SUMMARY_NOT_AVAILABLE { get => _aCCOUNT_SUMMARY_NOT_AVAILABLE; set => Set(ref _aCCOUNT_SUMMARY_NOT_AVAILABLE, value); }
     }
 
     public partial class YodleeDatasetUpdateEligibility : BaseEntity
     {
         private string _aLLOW_UPDATE_WITH_CREDENTIALS;
-        public string ALLOW_UPDATE_WITH_CREDENTIALS { get { return _aLLOW_UPDATE_WITH_CREDENTIALS; } set { _aLLOW_UPDATE_WITH_CREDENTIALS = value; OnPropertyChanged(nameof(ALLOW_UPDATE_WITH_CREDENTIALS)); } }
+        public string ALLOW_UPDATE_WITH_CREDENTIALS { get => _aLLOW_UPDATE_WITH_CREDENTIALS; set => Set(ref _aLLOW_UPDATE_WITH_CREDENTIALS, value); }
         private string _aLLOW_UPDATE;
-        public string ALLOW_UPDATE { get { return _aLLOW_UPDATE; } set { _aLLOW_UPDATE = value; OnPropertyChanged(nameof(ALLOW_UPDATE)); } }
+        public string ALLOW_UPDATE { get => _aLLOW_UPDATE; set => Set(ref _aLLOW_UPDATE, value); }
         private string _dISALLOW_UPDATE;
-        public string DISALLOW_UPDATE { get { return _dISALLOW_UPDATE; } set { _dISALLOW_UPDATE = value; OnPropertyChanged(nameof(DISALLOW_UPDATE)); } }
+        public string DISALLOW_UPDATE { get => _dISALLOW_UPDATE; set => Set(ref _dISALLOW_UPDATE, value); }
     }
 
     public partial class YodleeProviderAccountStatuses : BaseEntity
     {
         private string _uSER_INPUT_REQUIRED;
-        public string USER_INPUT_REQUIRED { get { return _uSER_INPUT_REQUIRED; } set { _uSER_INPUT_REQUIRED = value; OnPropertyChanged(nameof(USER_INPUT_REQUIRED)); } }
+        public string USER_INPUT_REQUIRED { get => _uSER_INPUT_REQUIRED; set => Set(ref _uSER_INPUT_REQUIRED, value); }
         private string _fAILED;
-        public string FAILED { get { return _fAILED; } set { _fAILED = value; OnPropertyChanged(nameof(FAILED)); } }
+        public string FAILED { get => _fAILED; set => Set(ref _fAILED, value); }
         private string _lOGIN_SUCCESSFUL_WITH_ALL_DATA;
-        public string LOGIN_SUCCESSFUL_WITH_ALL_DATA { get { return _lOGIN_SUCCESSFUL_WITH_ALL_DATA; } set { _lOGIN_SUCCESSFUL_WITH_ALL_DATA = value; OnPropertyChanged(nameof(LOGIN_SUCCESSFUL_WITH_ALL_DATA)); } }
+        public string LOGIN_SUCCESSFUL_WITH_ALL_DATA { get => _lOGIN_SUCCESSFUL_WITH_ALL_DATA; set => Set(ref _lOGIN_SUCCESSFUL_WITH_ALL_DATA, value); }
         private string _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE;
-        public string LOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE { get { return _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE; } set { _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE = value; OnPropertyChanged(nameof(LOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE)); } }
+        public string LOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE { get => _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE; set => Set(ref _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE, value); }
         private string _lOGIN_MFA;
-        public string LOGIN_MFA { get { return _lOGIN_MFA; } set { _lOGIN_MFA = value; OnPropertyChanged(nameof(LOGIN_MFA)); } }
+        public string LOGIN_MFA { get => _lOGIN_MFA; set => Set(ref _lOGIN_MFA, value); }
         private string _iN_PROGRESS;
-        public string IN_PROGRESS { get { return _iN_PROGRESS; } set { _iN_PROGRESS = value; OnPropertyChanged(nameof(IN_PROGRESS)); } }
+        public string IN_PROGRESS { get => _iN_PROGRESS; set => Set(ref _iN_PROGRESS, value); }
         private string _lOGIN_FAILED_CREDENTIALS_INCORRECT;
-        public string LOGIN_FAILED_CREDENTIALS_INCORRECT { get { return _lOGIN_FAILED_CREDENTIALS_INCORRECT; } set { _lOGIN_FAILED_CREDENTIALS_INCORRECT = value; OnPropertyChanged(nameof(LOGIN_FAILED_CREDENTIALS_INCORRECT)); } }
+        public string LOGIN_FAILED_CREDENTIALS_INCORRECT { get => _lOGIN_FAILED_CREDENTIALS_INCORRECT; set => Set(ref _lOGIN_FAILED_CREDENTIALS_INCORRECT, value); }
         private string _pROCESSING;
-        public string PROCESSING { get { return _pROCESSING; } set { _pROCESSING = value; OnPropertyChanged(nameof(PROCESSING)); } }
+        public string PROCESSING { get => _pROCESSING; set => Set(ref _pROCESSING, value); }
     }
 
     public partial class YodleeStatementTransaction : BaseEntity
     {
         private string _reference;
-        public string Reference { get { return _reference; } set { _reference = value; OnPropertyChanged(nameof(Reference)); } }
+        public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _status;
-        public string Status { get { return _status; } set { _status = value; OnPropertyChanged(nameof(Status)); } }
+        public string Status { get => _status; set => Set(ref _status, value); }
         private DateTime _transactionDate;
-        public DateTime TransactionDate { get { return _transactionDate; } set { _transactionDate = value; OnPropertyChanged(nameof(TransactionDate)); } }
+        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private decimal _amount;
-        public decimal Amount { get { return _amount; } set { _amount = value; OnPropertyChanged(nameof(Amount)); } }
+        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private byte _transactionType;
-        public byte TransactionType { get { return _transactionType; } set { _transactionType = value; OnPropertyChanged(nameof(TransactionType)); } }
+        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private string _description;
-        public string Description { get { return _description; } set { _description = value; OnPropertyChanged(nameof(Description)); } }
+        public string Description { get => _description; set => Set(ref _description, value); }
     }
 }

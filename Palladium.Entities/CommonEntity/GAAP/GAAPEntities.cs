@@ -30,116 +30,116 @@ namespace Palladium.Entities.CommonEntity.GAAP
     public partial class GAAPCustomerEntity : BaseEntity
     {
         private string _gAAPAccountName;
-        public string GAAPAccountName { get { return _gAAPAccountName; } set { _gAAPAccountName = value; OnPropertyChanged(nameof(GAAPAccountName)); } }
+        public string GAAPAccountName { get => _gAAPAccountName; set => Set(ref _gAAPAccountName, value); }
         private string _customerNumber;
-        public string CustomerNumber { get { return _customerNumber; } set { _customerNumber = value; OnPropertyChanged(nameof(CustomerNumber)); } }
+        public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _customerName;
-        public string CustomerName { get { return _customerName; } set { _customerName = value; OnPropertyChanged(nameof(CustomerName)); } }
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
     }
 
     public partial class GAAPDepartmentEntity : BaseEntity
     {
         private string _gAAPDepartment;
-        public string GAAPDepartment { get { return _gAAPDepartment; } set { _gAAPDepartment = value; OnPropertyChanged(nameof(GAAPDepartment)); } }
+        public string GAAPDepartment { get => _gAAPDepartment; set => Set(ref _gAAPDepartment, value); }
         private string _revenueAccountNumber;
-        public string RevenueAccountNumber { get { return _revenueAccountNumber; } set { _revenueAccountNumber = value; OnPropertyChanged(nameof(RevenueAccountNumber)); } }
+        public string RevenueAccountNumber { get => _revenueAccountNumber; set => Set(ref _revenueAccountNumber, value); }
         private string _purchasesAccountNumber;
-        public string PurchasesAccountNumber { get { return _purchasesAccountNumber; } set { _purchasesAccountNumber = value; OnPropertyChanged(nameof(PurchasesAccountNumber)); } }
+        public string PurchasesAccountNumber { get => _purchasesAccountNumber; set => Set(ref _purchasesAccountNumber, value); }
         private string _revenueAccountDesc;
-        public string RevenueAccountDesc { get { return _revenueAccountDesc; } set { _revenueAccountDesc = value; OnPropertyChanged(nameof(RevenueAccountDesc)); } }
+        public string RevenueAccountDesc { get => _revenueAccountDesc; set => Set(ref _revenueAccountDesc, value); }
         private string _purchaseAccountDesc;
-        public string PurchaseAccountDesc { get { return _purchaseAccountDesc; } set { _purchaseAccountDesc = value; OnPropertyChanged(nameof(PurchaseAccountDesc)); } }
+        public string PurchaseAccountDesc { get => _purchaseAccountDesc; set => Set(ref _purchaseAccountDesc, value); }
     }
 
     public partial class GAAPJournalEntryEntity : BaseEntity
     {
         private string _gAAPAccount;
-        public string GAAPAccount { get { return _gAAPAccount; } set { _gAAPAccount = value; OnPropertyChanged(nameof(GAAPAccount)); } }
+        public string GAAPAccount { get => _gAAPAccount; set => Set(ref _gAAPAccount, value); }
         private string _account;
-        public string Account { get { return _account; } set { _account = value; OnPropertyChanged(nameof(Account)); } }
+        public string Account { get => _account; set => Set(ref _account, value); }
         private bool _isNotMapped;
-        public bool IsNotMapped { get { return _isNotMapped; } set { _isNotMapped = value; OnPropertyChanged(nameof(IsNotMapped)); } }
+        public bool IsNotMapped { get => _isNotMapped; set => Set(ref _isNotMapped, value); }
         private string _accountType;
-        public string AccountType { get { return _accountType; } set { _accountType = value; OnPropertyChanged(nameof(AccountType)); } }
+        public string AccountType { get => _accountType; set => Set(ref _accountType, value); }
         private int _module;
-        public int Module { get { return _module; } set { _module = value; OnPropertyChanged(nameof(Module)); } }
+        public int Module { get => _module; set => Set(ref _module, value); }
         private decimal _debitAmount;
-        public decimal DebitAmount { get { return _debitAmount; } set { _debitAmount = value; OnPropertyChanged(nameof(DebitAmount)); } }
+        public decimal DebitAmount { get => _debitAmount; set => Set(ref _debitAmount, value); }
         private decimal _creditAmount;
-        public decimal CreditAmount { get { return _creditAmount; } set { _creditAmount = value; OnPropertyChanged(nameof(CreditAmount)); } }
+        public decimal CreditAmount { get => _creditAmount; set => Set(ref _creditAmount, value); }
         private string _gLContraAccount;
-        public string GLContraAccount { get { return _gLContraAccount; } set { _gLContraAccount = value; OnPropertyChanged(nameof(GLContraAccount)); } }
+        public string GLContraAccount { get => _gLContraAccount; set => Set(ref _gLContraAccount, value); }
         private string _accountDesc;
-        public string AccountDesc { get { return _accountDesc; } set { _accountDesc = value; OnPropertyChanged(nameof(AccountDesc)); } }
+        public string AccountDesc { get => _accountDesc; set => Set(ref _accountDesc, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private string _gLContraAccountDec;
-        public string GLContraAccountDec { get { return _gLContraAccountDec; } set { _gLContraAccountDec = value; OnPropertyChanged(nameof(GLContraAccountDec)); } }
+        public string GLContraAccountDec { get => _gLContraAccountDec; set => Set(ref _gLContraAccountDec, value); }
         private bool _isDebit;
-        public bool IsDebit { get { return _isDebit; } set { _isDebit = value; OnPropertyChanged(nameof(IsDebit)); } }
+        public bool IsDebit { get => _isDebit; set => Set(ref _isDebit, value); }
         private DateTime _transactionDate;
-        public DateTime TransactionDate { get { return _transactionDate; } set { _transactionDate = value; OnPropertyChanged(nameof(TransactionDate)); } }
+        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private string _taxCode;
-        public string TaxCode { get { return _taxCode; } set { _taxCode = value; OnPropertyChanged(nameof(TaxCode)); } }
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private bool _isVatAccount;
-        public bool IsVatAccount { get { return _isVatAccount; } set { _isVatAccount = value; OnPropertyChanged(nameof(IsVatAccount)); } }
+        public bool IsVatAccount { get => _isVatAccount; set => Set(ref _isVatAccount, value); }
         private bool _isSalesVatAccount;
-        public bool IsSalesVatAccount { get { return _isSalesVatAccount; } set { _isSalesVatAccount = value; OnPropertyChanged(nameof(IsSalesVatAccount)); } }
+        public bool IsSalesVatAccount { get => _isSalesVatAccount; set => Set(ref _isSalesVatAccount, value); }
     }
 
     public partial class GAAPStoreEntity : BaseEntity
     {
         private int _storeId;
-        public int StoreId { get { return _storeId; } set { _storeId = value; OnPropertyChanged(nameof(StoreId)); } }
+        public int StoreId { get => _storeId; set => Set(ref _storeId, value); }
         private string _aPIKey;
-        public string APIKey { get { return _aPIKey; } set { _aPIKey = value; OnPropertyChanged(nameof(APIKey)); } }
+        public string APIKey { get => _aPIKey; set => Set(ref _aPIKey, value); }
         private string _endpointURL;
-        public string EndpointURL { get { return _endpointURL; } set { _endpointURL = value; OnPropertyChanged(nameof(EndpointURL)); } }
+        public string EndpointURL { get => _endpointURL; set => Set(ref _endpointURL, value); }
         private string _storeEDICode;
-        public string StoreEDICode { get { return _storeEDICode; } set { _storeEDICode = value; OnPropertyChanged(nameof(StoreEDICode)); } }
+        public string StoreEDICode { get => _storeEDICode; set => Set(ref _storeEDICode, value); }
         private string _gAAPControlAccount;
-        public string GAAPControlAccount { get { return _gAAPControlAccount; } set { _gAAPControlAccount = value; OnPropertyChanged(nameof(GAAPControlAccount)); } }
+        public string GAAPControlAccount { get => _gAAPControlAccount; set => Set(ref _gAAPControlAccount, value); }
         private string _comment;
-        public string Comment { get { return _comment; } set { _comment = value; OnPropertyChanged(nameof(Comment)); } }
+        public string Comment { get => _comment; set => Set(ref _comment, value); }
         private string _gAAPControlAccountDesc;
-        public string GAAPControlAccountDesc { get { return _gAAPControlAccountDesc; } set { _gAAPControlAccountDesc = value; OnPropertyChanged(nameof(GAAPControlAccountDesc)); } }
+        public string GAAPControlAccountDesc { get => _gAAPControlAccountDesc; set => Set(ref _gAAPControlAccountDesc, value); }
         private bool _isInactive;
-        public bool IsInactive { get { return _isInactive; } set { _isInactive = value; OnPropertyChanged(nameof(IsInactive)); } }
+        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _storeName;
-        public string StoreName { get { return _storeName; } set { _storeName = value; OnPropertyChanged(nameof(StoreName)); } }
+        public string StoreName { get => _storeName; set => Set(ref _storeName, value); }
         private string _saleVATCode;
-        public string SaleVATCode { get { return _saleVATCode; } set { _saleVATCode = value; OnPropertyChanged(nameof(SaleVATCode)); } }
+        public string SaleVATCode { get => _saleVATCode; set => Set(ref _saleVATCode, value); }
         private string _purchaseVATCode;
-        public string PurchaseVATCode { get { return _purchaseVATCode; } set { _purchaseVATCode = value; OnPropertyChanged(nameof(PurchaseVATCode)); } }
+        public string PurchaseVATCode { get => _purchaseVATCode; set => Set(ref _purchaseVATCode, value); }
         private bool _isEnableEDI;
-        public bool IsEnableEDI { get { return _isEnableEDI; } set { _isEnableEDI = value; OnPropertyChanged(nameof(IsEnableEDI)); } }
+        public bool IsEnableEDI { get => _isEnableEDI; set => Set(ref _isEnableEDI, value); }
         private ObservableCollection<GAAPDepartmentEntity> _gAAPDepartmentEntities;
-        public ObservableCollection<GAAPDepartmentEntity> GAAPDepartmentEntities { get { return _gAAPDepartmentEntities; } set { _gAAPDepartmentEntities = value; OnPropertyChanged(nameof(GAAPDepartmentEntities)); } }
+        public ObservableCollection<GAAPDepartmentEntity> GAAPDepartmentEntities { get => _gAAPDepartmentEntities; set => Set(ref _gAAPDepartmentEntities, value); }
         private ObservableCollection<GAAPCustomerEntity> _gAAPCustomerEntities;
-        public ObservableCollection<GAAPCustomerEntity> GAAPCustomerEntities { get { return _gAAPCustomerEntities; } set { _gAAPCustomerEntities = value; OnPropertyChanged(nameof(GAAPCustomerEntities)); } }
+        public ObservableCollection<GAAPCustomerEntity> GAAPCustomerEntities { get => _gAAPCustomerEntities; set => Set(ref _gAAPCustomerEntities, value); }
         private ObservableCollection<GAAPTenderTypeEntity> _gAAPTenderTypeEntities;
-        public ObservableCollection<GAAPTenderTypeEntity> GAAPTenderTypeEntities { get { return _gAAPTenderTypeEntities; } set { _gAAPTenderTypeEntities = value; OnPropertyChanged(nameof(GAAPTenderTypeEntities)); } }
+        public ObservableCollection<GAAPTenderTypeEntity> GAAPTenderTypeEntities { get => _gAAPTenderTypeEntities; set => Set(ref _gAAPTenderTypeEntities, value); }
         private ObservableCollection<GAAPSupplierEntity> _gAAPSupplierEntities;
-        public ObservableCollection<GAAPSupplierEntity> GAAPSupplierEntities { get { return _gAAPSupplierEntities; } set { _gAAPSupplierEntities = value; OnPropertyChanged(nameof(GAAPSupplierEntities)); } }
+        public ObservableCollection<GAAPSupplierEntity> GAAPSupplierEntities { get => _gAAPSupplierEntities; set => Set(ref _gAAPSupplierEntities, value); }
     }
 
     public partial class GAAPSupplierEntity : BaseEntity
     {
         private string _gAAPSupplier;
-        public string GAAPSupplier { get { return _gAAPSupplier; } set { _gAAPSupplier = value; OnPropertyChanged(nameof(GAAPSupplier)); } }
+        public string GAAPSupplier { get => _gAAPSupplier; set => Set(ref _gAAPSupplier, value); }
         private string _supplierNumber;
-        public string SupplierNumber { get { return _supplierNumber; } set { _supplierNumber = value; OnPropertyChanged(nameof(SupplierNumber)); } }
+        public string SupplierNumber { get => _supplierNumber; set => Set(ref _supplierNumber, value); }
         private string _supplierName;
-        public string SupplierName { get { return _supplierName; } set { _supplierName = value; OnPropertyChanged(nameof(SupplierName)); } }
+        public string SupplierName { get => _supplierName; set => Set(ref _supplierName, value); }
     }
 
     public partial class GAAPTenderTypeEntity : BaseEntity
     {
         private string _gAAPPayTypeDescription;
-        public string GAAPPayTypeDescription { get { return _gAAPPayTypeDescription; } set { _gAAPPayTypeDescription = value; OnPropertyChanged(nameof(GAAPPayTypeDescription)); } }
+        public string GAAPPayTypeDescription { get => _gAAPPayTypeDescription; set => Set(ref _gAAPPayTypeDescription, value); }
         private string _gLAccountNumber;
-        public string GLAccountNumber { get { return _gLAccountNumber; } set { _gLAccountNumber = value; OnPropertyChanged(nameof(GLAccountNumber)); } }
+        public string GLAccountNumber { get => _gLAccountNumber; set => Set(ref _gLAccountNumber, value); }
         private string _gLAccountDesc;
-        public string GLAccountDesc { get { return _gLAccountDesc; } set { _gLAccountDesc = value; OnPropertyChanged(nameof(GLAccountDesc)); } }
+        public string GLAccountDesc { get => _gLAccountDesc; set => Set(ref _gLAccountDesc, value); }
     }
 }
