@@ -47,7 +47,7 @@ namespace Palladium.Controls
                 return Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\EntCustPicker.xml";
             }
         }
-        public GridView thisView
+        public DevExpress.XtraGrid.Views.Grid.GridView thisView
         {
             get
             {

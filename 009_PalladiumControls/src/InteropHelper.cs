@@ -25,6 +25,18 @@ namespace Palladium.Controls
         /// </summary>
         static InteropHelper()
         {
+            try
+            {
+                EnableModelessKeyboardInteropOnLoad();
+            }
+            catch (FileNotFoundException)
+            {
+                // A runtime without WPF (Mono) has no windows to hook; the other members still work.
+            }
+        }
+
+        private static void EnableModelessKeyboardInteropOnLoad()
+        {
             EventManager.RegisterClassHandler(typeof(Window), Window.LoadedEvent, new RoutedEventHandler((s, e) =>
             {
                 ElementHost.EnableModelessKeyboardInterop((Window)s);

@@ -17,7 +17,7 @@ namespace Palladium.Controls
     public partial class PODFileIcon : UserControl
     {
         public PODFileIcons Parent { get; set; }
-        public Document DocumentFile { get; set; }
+        public Palladium.DAL.Document DocumentFile { get; set; }
         enum eOnOff
         {
             On = 1,

@@ -905,7 +905,7 @@ namespace Palladium.Controls
                     }
 
                     // set the alignment, if wanted to override the setting stored in the settings xml file
-                    if (Column.Alignment != GridDisplayColumn.eAlignment.None)
+                    if (Column.Alignment != GridDisplayColumn.eAlignment.Default)
                     {
                         if (Column.Alignment == GridDisplayColumn.eAlignment.Left)
                             Align(textColumn, TextAlignment.Left);

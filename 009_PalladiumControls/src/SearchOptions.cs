@@ -1,5 +1,4 @@
 using System.Windows;
-using Palladium.Shared.DAL;
 
 namespace Palladium.Controls
 {

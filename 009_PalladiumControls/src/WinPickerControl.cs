@@ -308,7 +308,7 @@ namespace Palladium.Controls
                     }
                 }
                 string displayName = "";
-                CodeColumn myColumn;
+                TranslateNames myColumn;
                 myColumn = TranslateNames.GetFieldName(@"EntInvPicker.xml", Column.FieldName);
                 // When the translation file gives no caption for a field, the caption becomes
                 // empty.
@@ -463,7 +463,7 @@ namespace Palladium.Controls
                     }
                 }
                 string displayName = "";
-                CodeColumn myColumn;
+                TranslateNames myColumn;
                 myColumn = TranslateNames.GetFieldName(@"EntInvPicker.xml", Column.FieldName);
                 if (myColumn.Caption != "")
                 {
