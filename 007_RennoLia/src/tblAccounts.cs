@@ -560,6 +560,7 @@ namespace RennoLia
                 {
                     cmd.CommandType = CommandType.StoredProcedure;
                     cmd.CommandText = "[DeletetblAccounts]";
+                    cmd.Parameters.Add(new SqlParameter("@intGLNumber", objRecord.intGLNumber));
                     cmd.ExecuteNonQuery();
                 }
             }

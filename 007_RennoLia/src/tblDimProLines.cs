@@ -480,8 +480,7 @@ namespace RennoLia
         }
 
         /// <summary>
-        /// Calls DeletetblDimProLines with no parameters added. Nothing from objRecord reaches the
-        /// procedure.
+        /// Calls DeletetblDimProLines for the record's profile code and line number.
         /// </summary>
         public void DeletetblDimProLines(tblDimProLines objRecord)
         {
@@ -494,6 +493,8 @@ namespace RennoLia
                 {
                     cmd.CommandType = System.Data.CommandType.StoredProcedure;
                     cmd.CommandText = "[DeletetblDimProLines]";
+                    cmd.Parameters.Add(new SqlParameter("@strDimProCode", objRecord.strDimProCode));
+                    cmd.Parameters.Add(new SqlParameter("@intLineNo", objRecord.intLineNo));
 
                     cmd.ExecuteNonQuery();
 

@@ -618,8 +618,7 @@ namespace RennoLia
         }
 
         /// <summary>
-        /// No parameters are added before the call, so the contents of objRecord have no effect on
-        /// the procedure.
+        /// Calls DeletetblDimProLines for the record's profile code and line number.
         /// </summary>
         public void DeletetblDimProLines(tblDimProLines objRecord)
         {
@@ -632,6 +631,8 @@ namespace RennoLia
                 {
                     cmd.CommandType = System.Data.CommandType.StoredProcedure;
                     cmd.CommandText = "[DeletetblDimProLines]";
+                    cmd.Parameters.Add(new SqlParameter("@strDimProCode", objRecord.strDimProCode));
+                    cmd.Parameters.Add(new SqlParameter("@intLineNo", objRecord.intLineNo));
 
                     cmd.ExecuteNonQuery();
 

@@ -167,7 +167,7 @@ public void UpdatetblDimensionProfiles(tblDimensionProfiles objRecord)
 }
 
 /// <summary>
-/// Runs DeletetblDimensionProfiles with no parameters added to the command.
+/// Runs DeletetblDimensionProfiles for the record's profile code.
 /// </summary>
 public void DeletetblDimensionProfiles(tblDimensionProfiles objRecord) 
 { 
@@ -178,6 +178,7 @@ public void DeletetblDimensionProfiles(tblDimensionProfiles objRecord)
       {
           objCmd.CommandType = System.Data.CommandType.StoredProcedure;
           objCmd.CommandText = "[DeletetblDimensionProfiles]";
+          objCmd.Parameters.Add(new SqlParameter("@strDimProCode", objRecord.strDimProCode));
           objCmd.ExecuteNonQuery();
        }
    }

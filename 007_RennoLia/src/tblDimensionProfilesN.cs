@@ -229,7 +229,7 @@ public void UpdatetblDimensionProfiles(tblDimensionProfiles objRecord)
 }
 
 /// <summary>
-/// The command carries no parameters, so the procedure's own definition fixes what is deleted.
+/// Runs DeletetblDimensionProfiles for the record's profile code.
 /// </summary>
 public void DeletetblDimensionProfiles(tblDimensionProfiles objRecord) 
 { 
@@ -240,6 +240,7 @@ public void DeletetblDimensionProfiles(tblDimensionProfiles objRecord)
       {
           objCmd.CommandType = System.Data.CommandType.StoredProcedure;
           objCmd.CommandText = "[DeletetblDimensionProfiles]";
+          objCmd.Parameters.Add(new SqlParameter("@strDimProCode", objRecord.strDimProCode));
           objCmd.ExecuteNonQuery();
        }
    }

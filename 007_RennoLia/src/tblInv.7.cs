@@ -250,10 +250,9 @@ namespace RennoLia
 				cnn.Open();
 				using (SqlCommand cmd = cnn.CreateCommand())
 				{
-					// The procedure is called by name only; which rows it removes is decided
-					// inside the procedure.
 					cmd.CommandType = CommandType.StoredProcedure;
 					cmd.CommandText = "[DeletetblInv]";
+					cmd.Parameters.Add(new SqlParameter("@strPartNumber", objRecord.strPartNumber));
 					// The affected row count is discarded, so a delete that removes nothing is not
 					// reported to the caller.
 					cmd.ExecuteNonQuery();

@@ -344,8 +344,7 @@ namespace RennoLia
         #region Public Methods
 
         /// <summary>
-        /// Calls DeletetblInvCat with no parameters at all; objRecord is not used. Which rows are
-        /// affected depends entirely on the procedure.
+        /// Calls DeletetblInvCat for the record's category.
         /// </summary>
         public void DeletetblInvCat(tblInvCat objRecord)
         {
@@ -359,6 +358,7 @@ namespace RennoLia
                 {
                     cmdTemp.CommandType = CommandType.StoredProcedure;
                     cmdTemp.CommandText = "[DeletetblInvCat]";
+                    cmdTemp.Parameters.Add(new SqlParameter("@strCategory", objRecord.strCategory));
 
 
                     cmdTemp.ExecuteNonQuery();

@@ -337,10 +337,6 @@ namespace Palladium.DAL
                             trans.strDescription = General.SafeGetString(sqlReader1, sqlReader1.GetOrdinal("strDescription"));
                             trans.intCalculationMethod = (General.SafeGetInt32(sqlReader1, sqlReader1.GetOrdinal("intCalculationMethod")) == null ? 0 : General.SafeGetInt32(sqlReader1, sqlReader1.GetOrdinal("intCalculationMethod")));
                             trans.decPercentage = sqlReader1.GetDecimal(sqlReader1.GetOrdinal("decPercentage"));
-                            // The value assigned here is overwritten on the next line by
-                            // SafeGetInt32. Both reads still run, so an incompatible column type
-                            // can throw at either one.
-                            trans.intYears = sqlReader1.GetDecimal(sqlReader1.GetOrdinal("intYears"));
                             trans.intYears = General.SafeGetInt32(sqlReader1, sqlReader1.GetOrdinal("intYears"));
                             trans.decIniPercentage = sqlReader1.GetDecimal(sqlReader1.GetOrdinal("decIniPercentage"));
                             trans.bitInactive = sqlReader1.GetBoolean(sqlReader1.GetOrdinal("bitInactive"));

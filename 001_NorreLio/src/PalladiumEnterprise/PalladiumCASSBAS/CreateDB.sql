@@ -1,6 +1,11 @@
 -- CreateDB: the company database (one per company, paldb<Company>). Run by CASSBAS batch by
 -- batch (a batch ends at a line holding only GO) on a connection to the new, empty database.
--- Plain T-SQL. Tables, then the procedures and functions the data layers call, module by module.
+-- Plain T-SQL: the split function, the tables, then the procedures and functions the data
+-- layers call, module by module (007 RennoLia, 010 Palladium.DAL).
+-- The tables hold the columns the program's code reads and writes. Where the program inserts
+-- positionally (INSERT INTO t VALUES ...), the columns follow that order; a slot that no
+-- statement names is colN. A column clUsers reads but nothing writes is a computed NULL, so
+-- clUsers' positional INSERT stays valid.
 
 -- Splits a delimited list into a one-column table ([Value]); used as
 -- "x IN (SELECT * FROM fnSplitStringAsTable(@List, ','))". Empty items are left out.
@@ -93,7 +98,7 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnDeposits] bit NULL DEFAULT 0,
     [blnInvPDT] bit NULL DEFAULT 0,
     [blnARPersons] bit NULL DEFAULT 0,
-    [APBatch] nvarchar(100) NULL,
+    [blnAPBatch] bit NULL DEFAULT 0,
     [blnAPBrowser] bit NULL DEFAULT 0,
     [blnARBrowser] bit NULL DEFAULT 0,
     [blnTemplates] bit NULL DEFAULT 0,
@@ -101,7 +106,7 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnWHRec] bit NULL DEFAULT 0,
     [blnWHPick] bit NULL DEFAULT 0,
     [blnWHBatch] bit NULL DEFAULT 0,
-    [uidUserID] uniqueidentifier NULL,
+    [uID] uniqueidentifier NULL,
     [blnFiles] bit NULL DEFAULT 0,
     [strLocName] nvarchar(255) NULL,
     [blnCycle] bit NULL DEFAULT 0,
@@ -118,8 +123,8 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnWHCont] bit NULL DEFAULT 0,
     [blnWHMani] bit NULL DEFAULT 0,
     [blnWHShBrow] bit NULL DEFAULT 0,
-    [JobCost] nvarchar(100) NULL,
-    [GLDept] nvarchar(100) NULL,
+    [blnJobCost] bit NULL DEFAULT 0,
+    [blnDept] bit NULL DEFAULT 0,
     [blnSubLedger] bit NULL DEFAULT 0,
     [blnCLetters] bit NULL DEFAULT 0,
     [blnTop20] bit NULL DEFAULT 0,
@@ -428,7 +433,7 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnDashAP] bit NULL DEFAULT 0,
     [blnDashInventory] bit NULL DEFAULT 0,
     [blnDashWarehouse] bit NULL DEFAULT 0,
-    [blnPOApprovalsSetup] bit NULL DEFAULT 0,
+    [blnAPSetupPOApprovers] bit NULL DEFAULT 0,
     [blnApprovePurchaseOrders] bit NULL DEFAULT 0,
     [blnMFRWCTransfer] bit NULL DEFAULT 0,
     [blnInvCatMarginApproval] bit NULL DEFAULT 0,
@@ -445,14 +450,14 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnMobPhDashSalesPerf] bit NULL DEFAULT 0,
     [blnMobPhPOApproval] bit NULL DEFAULT 0,
     [blnMobPhDashTimesheet] bit NULL DEFAULT 0,
-    [blnBRProjClaimStmnt] bit NULL DEFAULT 0,
+    [blnBRProjClaimStatement] bit NULL DEFAULT 0,
     [blnARRRTranCancelSalesDocs] bit NULL DEFAULT 0,
     [blnAREditDeliveryMethod] bit NULL DEFAULT 0,
     [blnInvIsRepackaging] bit NULL DEFAULT 0,
     [blnIRRepackaging] bit NULL DEFAULT 0,
-    [blnInvContractBilling] bit NULL DEFAULT 0,
-    [blnInvContractBillingType] bit NULL DEFAULT 0,
-    [blnInvProcessContractBilling] bit NULL DEFAULT 0,
+    [blnContractBilling] bit NULL DEFAULT 0,
+    [blnContractBillingType] bit NULL DEFAULT 0,
+    [blnProcessContractBilling] bit NULL DEFAULT 0,
     [blnARRRecurringInvoice] bit NULL DEFAULT 0,
     [blnARRContractExpiry] bit NULL DEFAULT 0,
     [blnARRContractReconciliation] bit NULL DEFAULT 0,
@@ -466,12 +471,12 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnMFRJobStatus] bit NULL DEFAULT 0,
     [blnARSalesOrderEDI] bit NULL DEFAULT 0,
     [blnInvWorkCentres] bit NULL DEFAULT 0,
-    [APGRVAdjustmentApproval] nvarchar(100) NULL,
-    [APReturnSelection] nvarchar(100) NULL,
-    [APReturnAdjustmentApproval] nvarchar(100) NULL,
-    [ARDAAdjustmentApproval] nvarchar(100) NULL,
-    [MFReverseJobs] nvarchar(100) NULL,
-    [MFReverseJobEditQty] nvarchar(100) NULL,
+    [blnAPGRVAdjustmentApproval] bit NULL DEFAULT 0,
+    [blnAPReturnSelection] bit NULL DEFAULT 0,
+    [blnAPReturnAdjustmentApproval] bit NULL DEFAULT 0,
+    [blnARDAAdjustmentApproval] bit NULL DEFAULT 0,
+    [blnMFReverseJobs] bit NULL DEFAULT 0,
+    [blnMFReverseJobEditQty] bit NULL DEFAULT 0,
     [blnIRFinInvBin] bit NULL DEFAULT 0,
     [blnAPPriceChangeAllowed] bit NULL DEFAULT 0,
     [blnGLMergeAccounts] bit NULL DEFAULT 0,
@@ -503,10 +508,60 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnAPPRBudOnPRApproval] bit NULL DEFAULT 0,
     [blnAPBudgetAnalysis] bit NULL DEFAULT 0,
     [blnMFBlockDesc] bit NULL DEFAULT 0,
-    [blnAPSetupPOApprovers] bit NULL DEFAULT 0,
-    [blnAPGRVAdjustmentApproval] bit NULL DEFAULT 0,
-    [blnAPReturnAdjustmentApproval] bit NULL DEFAULT 0,
+    [blnAPETIMSPurchasesTrans] bit NULL DEFAULT 0,
+    [blnOverBudgetReq] bit NULL DEFAULT 0,
+    [blnNonBudgetReq] bit NULL DEFAULT 0,
     [blnMFBOMItemCostsOnReport] bit NULL DEFAULT 0,
+    [blnWSWorkshop] AS CAST(NULL AS bit),
+    [blnWSBrowser] AS CAST(NULL AS bit),
+    [blnWSInvoice] AS CAST(NULL AS bit),
+    [blnWSInvoiceAdjAllowed] AS CAST(NULL AS bit),
+    [blnWSPrintPreview] AS CAST(NULL AS bit),
+    [blnWSProcessJob] AS CAST(NULL AS bit),
+    [blnWSProcessJobRemove] AS CAST(NULL AS bit),
+    [blnWSProcessJobAdjAllowed] AS CAST(NULL AS bit),
+    [blnWSQuote] AS CAST(NULL AS bit),
+    [blnWSQuoteRemove] AS CAST(NULL AS bit),
+    [blnWSQuoteAdjAllowed] AS CAST(NULL AS bit),
+    [blnWSCreditNote] AS CAST(NULL AS bit),
+    [blnWSCNChangesAllowed] AS CAST(NULL AS bit),
+    [blnWSCNAdjAllowed] AS CAST(NULL AS bit),
+    [blnWSCreditRequest] AS CAST(NULL AS bit),
+    [blnWSCreditRequestsRemove] AS CAST(NULL AS bit),
+    [blnWSCRAdjAllowed] AS CAST(NULL AS bit),
+    [blnWSAllowCreditNotesAndRequestItems] AS CAST(NULL AS bit),
+    [blnWSReceipts] AS CAST(NULL AS bit),
+    [blnWSReceiptsReversal] AS CAST(NULL AS bit),
+    [blnWSServiceableItem] AS CAST(NULL AS bit),
+    [blnWSServiceableItemType] AS CAST(NULL AS bit),
+    [blnWSJobTemplate] AS CAST(NULL AS bit),
+    [blnWSSetupTechnician] AS CAST(NULL AS bit),
+    [blnWSSchedule] AS CAST(NULL AS bit),
+    [blnWSInventoryIssue] AS CAST(NULL AS bit),
+    [blnworkshop0] AS CAST(NULL AS bit),
+    [blnWSTran] AS CAST(NULL AS bit),
+    [blnWSWorkInProgress] AS CAST(NULL AS bit),
+    [blnWSJobProfitability] AS CAST(NULL AS bit),
+    [blnWSResourceUsage] AS CAST(NULL AS bit),
+    [blnWSJobCostVariance] AS CAST(NULL AS bit),
+    [blnWSLists] AS CAST(NULL AS bit),
+    [blnWSJobTemplateList] AS CAST(NULL AS bit),
+    [blnWSServiceHistory] AS CAST(NULL AS bit),
+    [blnPOSTerminalSetup] AS CAST(NULL AS bit),
+    [blnPOSProfileMenu] AS CAST(NULL AS bit),
+    [blnPOSTerminalSetupList] AS CAST(NULL AS bit),
+    [blnARLayby] AS CAST(NULL AS bit),
+    [blnARChangeCustOnLB] AS CAST(NULL AS bit),
+    [blnARLaybyRemove] AS CAST(NULL AS bit),
+    [blnARLBAdjAllowed] AS CAST(NULL AS bit),
+    [blnARCreditBlockLB] AS CAST(NULL AS bit),
+    [blnPOSFormsSetup] AS CAST(NULL AS bit),
+    [blnPOSSync] AS CAST(NULL AS bit),
+    [blnPOSReinstallStoredProcedures] AS CAST(NULL AS bit),
+    [blnESDSetupRegistration] AS CAST(NULL AS bit),
+    [blnWRShipment] AS CAST(NULL AS bit),
+    [bitIsEditComponentCost] AS CAST(NULL AS bit),
+    [blnPOSDrawerGroups] AS CAST(NULL AS bit),
     CONSTRAINT [PK_tblUsers] PRIMARY KEY ([strUserName])
 )
 GO
@@ -857,15 +912,6 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [strSMTP] nvarchar(100) NULL,
     [strSMTPPwd] nvarchar(100) NULL,
     [strSMTPUser] nvarchar(100) NULL,
-    [intAPOverReceiving] int NULL,
-    [intAPPartDeliveries] int NULL,
-    [intAPRefChk] int NULL,
-    [intDecimalQuantity] int NULL,
-    [intProcessDocsP] int NULL,
-    [strAirAccNo] nvarchar(100) NULL,
-    [strAutoPI] nvarchar(100) NULL,
-    [strAutoPO] nvarchar(100) NULL,
-    [strFHQPricelist] nvarchar(100) NULL,
     [bitAPAllowProcessTotal] bit NULL DEFAULT 0,
     [bitAPAutoPrintInv] bit NULL DEFAULT 0,
     [bitAPClearDocs] bit NULL DEFAULT 0,
@@ -902,7 +948,16 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitProjGRV] bit NULL DEFAULT 0,
     [bitProjPurch] bit NULL DEFAULT 0,
     [bitVendStockCodes] bit NULL DEFAULT 0,
-    [bitWHAutoPrintInv] bit NULL DEFAULT 0
+    [bitWHAutoPrintInv] bit NULL DEFAULT 0,
+    [intAPOverReceiving] int NULL,
+    [intAPPartDeliveries] int NULL,
+    [intAPRefChk] int NULL,
+    [intDecimalQuantity] int NULL,
+    [intProcessDocsP] int NULL,
+    [strAirAccNo] nvarchar(100) NULL,
+    [strAutoPI] nvarchar(100) NULL,
+    [strAutoPO] nvarchar(100) NULL,
+    [strFHQPricelist] nvarchar(100) NULL
 )
 GO
 
@@ -1196,7 +1251,7 @@ CREATE TABLE [dbo].[tblCustomers] (
     [decCreditLimit] decimal(19,4) NULL DEFAULT 0,
     [decCreditLimitOverride] decimal(19,4) NULL DEFAULT 0,
     [decIntRate] decimal(19,4) NULL DEFAULT 0,
-    [decTotal] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
     [dteCreditLimitExpiryDate] datetime NULL,
     [dteUpdated] datetime NULL,
     [imgPicture] varbinary(max) NULL,
@@ -1250,7 +1305,6 @@ CREATE TABLE [dbo].[tblCurrency] (
     [intDecimals] tinyint NULL,
     [strCentsName] nvarchar(100) NULL,
     [bitHome] bit NULL DEFAULT 0,
-    [decExcRate] decimal(19,6) NULL DEFAULT 0,
     [bitInactive] bit NULL DEFAULT 0,
     CONSTRAINT [PK_tblCurrency] PRIMARY KEY ([strCurrency])
 )
@@ -1505,7 +1559,7 @@ CREATE TABLE [dbo].[tblInv] (
     [decMovingAvgCost] decimal(19,4) NULL DEFAULT 0,
     [strSubCategory] nvarchar(100) NULL,
     [strSubCategoryGroup] nvarchar(100) NULL,
-    [bitOtherCmp] nvarchar(100) NULL,
+    [bitOtherCmp] bit NULL DEFAULT 0,
     [decSumManuf] decimal(19,4) NULL DEFAULT 0,
     [decTransferOrder] decimal(19,4) NULL DEFAULT 0,
     [decGoodsInTransit] decimal(19,4) NULL DEFAULT 0,
@@ -2110,14 +2164,14 @@ CREATE TABLE [dbo].[tblContractBillTypes] (
     [dteSystemDate] datetime NULL,
     [dteActivateFrom] datetime NULL,
     [dteTerminateOn] datetime NULL,
-    [lngID] bigint NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblContractBillTypes] PRIMARY KEY ([strContBillType])
 )
 GO
 
-CREATE TABLE [dbo].[tblInvLocationBin] (
+CREATE TABLE [dbo].[tblInvLocBin] (
     [lngId] bigint IDENTITY(1,1) NOT NULL,
-    [strLocationName] nvarchar(255) NULL,
+    [strLocName] nvarchar(255) NULL,
     [strBinCode] nvarchar(100) NULL,
     [strDescription] nvarchar(255) NULL,
     [decCapacity] decimal(19,4) NULL DEFAULT 0,
@@ -2127,14 +2181,13 @@ CREATE TABLE [dbo].[tblInvLocationBin] (
     [bitProductionBin] bit NULL DEFAULT 0,
     [bitStockingBin] bit NULL DEFAULT 0,
     [bitInactive] bit NULL DEFAULT 0,
-    [strLocName] nvarchar(255) NULL,
-    CONSTRAINT [PK_tblInvLocationBin] PRIMARY KEY ([lngId])
+    CONSTRAINT [PK_tblInvLocBin] PRIMARY KEY ([lngId])
 )
 GO
 
-CREATE TABLE [dbo].[tblInvBinExt] (
+CREATE TABLE [dbo].[tblInvExtBin] (
     [strPartNumber] nvarchar(100) NOT NULL,
-    [strLocationName] nvarchar(255) NOT NULL,
+    [strLocName] nvarchar(255) NOT NULL,
     [lngBinId] bigint NOT NULL,
     [decAvail] decimal(19,4) NULL DEFAULT 0,
     [decAlloc] decimal(19,4) NULL DEFAULT 0,
@@ -2142,7 +2195,9 @@ CREATE TABLE [dbo].[tblInvBinExt] (
     [decMaximumQty] decimal(19,4) NULL DEFAULT 0,
     [bitAllowed] bit NULL DEFAULT 0,
     [bitDefault] bit NULL DEFAULT 0,
-    CONSTRAINT [PK_tblInvBinExt] PRIMARY KEY ([strPartNumber], [strLocationName], [lngBinId])
+    [decOpenQty] decimal(19,4) NULL DEFAULT 0,
+    [decOpenValue] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvExtBin] PRIMARY KEY ([strPartNumber], [strLocName], [lngBinId])
 )
 GO
 
@@ -2304,6 +2359,5789 @@ CREATE TABLE [dbo].[tblAcctHist] (
     [dteYearStart] datetime NULL,
     [dteYearEnd] datetime NULL,
     CONSTRAINT [PK_tblAcctHist] PRIMARY KEY ([uidYearID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAsmDocDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strAsmDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvAsmDocDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIssReqDocDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strInvIssReqDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvIssReqDocDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvRepackDocDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strRepackDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvRepackDocDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvoiceDocDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocPDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strInvPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvoiceDocPDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblManCloseJobBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strInvDocId] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblManCloseJobBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompInvBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strWIPDocId] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblManWIPCompInvBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDADTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strOrdDADocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblOrderDocDADTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPGDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strOrdPGDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblOrderDocPGDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblPickTicketsDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strPkTkDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [bitPickingBin] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblPickTicketsDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblPurchaseREDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strREName] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblPurchaseREDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesREDTBin] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strREName] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblSalesREDTBin] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblContractType] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strContractType] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblContractType] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerCatSec] (
+    [strCustCategory] nvarchar(100) NOT NULL,
+    [strUserName] nvarchar(255) NOT NULL,
+    CONSTRAINT [PK_tblCustomerCatSec] PRIMARY KEY ([strCustCategory], [strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountClass] (
+    [intAccClass] int NOT NULL,
+    [strAcctType] nvarchar(50) NULL,
+    [strCustomLabel] nvarchar(100) NULL,
+    [strDefaultLabel] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblAccountClass] PRIMARY KEY ([intAccClass])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvLocBinSec] (
+    [strLocName] nvarchar(255) NOT NULL,
+    [strBinCode] nvarchar(100) NOT NULL,
+    [strUserName] nvarchar(255) NOT NULL,
+    CONSTRAINT [PK_tblInvLocBinSec] PRIMARY KEY ([strLocName], [strBinCode], [strUserName])
+)
+GO
+
+CREATE TABLE [dbo].[tblCurrencyExc] (
+    [strCurrency] nvarchar(100) NOT NULL,
+    [dteDate] datetime NOT NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [decMinRate] decimal(19,4) NULL DEFAULT 0,
+    [decMaxRate] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCurrencyExc] PRIMARY KEY ([strCurrency], [dteDate])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvNumConv] (
+    [strSeg1Name] nvarchar(255) NULL,
+    [strSeg2Name] nvarchar(255) NULL,
+    [strSeg3Name] nvarchar(255) NULL,
+    [strSeg4Name] nvarchar(255) NULL,
+    [strInvNumConv] nvarchar(100) NULL,
+    [intSeg1Type] int NULL,
+    [intSeg2Type] int NULL,
+    [intSeg3Type] int NULL,
+    [intSeg4Type] int NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitAllowHyphens] bit NULL DEFAULT 0,
+    [bitSeg1Checked] bit NULL DEFAULT 0,
+    [intSeg1Places] int NULL,
+    [bitSeg2Checked] bit NULL DEFAULT 0,
+    [intSeg2Places] int NULL,
+    [bitSeg3Checked] bit NULL DEFAULT 0,
+    [intSeg3Places] int NULL,
+    [bitSeg4Checked] bit NULL DEFAULT 0,
+    [intSeg4Places] int NULL,
+    [strSeg4StartAt] nvarchar(100) NULL,
+    [strSeg1StartAt] nvarchar(100) NULL,
+    [strSeg2StartAt] nvarchar(100) NULL,
+    [strSeg3StartAt] nvarchar(100) NULL,
+    [intNumberType] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTaxCodeExt] (
+    [strTaxCode] nvarchar(100) NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [bitIncluded] bit NULL DEFAULT 0,
+    [strTaxName] nvarchar(255) NULL,
+    [intStatus] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTaxCodes] (
+    [strTaxCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [bitDefCustomers] bit NULL DEFAULT 0,
+    [intAllowedJournals] int NULL,
+    [bitDefVendors] bit NULL DEFAULT 0,
+    [bitDefCBPayments] bit NULL DEFAULT 0,
+    [bitDefCBReceipts] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPasswordPolicy] (
+    [Id] bigint IDENTITY(1,1) NOT NULL,
+    [PolicyName] nvarchar(100) NULL,
+    [MinLength] int NULL,
+    [MaxLength] int NULL,
+    [NoOfUppercaseLetters] int NULL,
+    [NoOfDigits] int NULL,
+    [NoOfSpecialLetters] int NULL,
+    [IsApplied] bit NULL DEFAULT 0,
+    [PasswordAgeInterval] int NULL,
+    [SessionTimeOutInterval] int NULL,
+    [IsSendEmailOnLogin] bit NULL DEFAULT 0,
+    [IsInactive] bit NULL DEFAULT 0,
+    [ModifiedBy] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblPasswordPolicy] PRIMARY KEY ([Id])
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDrs] (
+    [strDrawerName] nvarchar(100) NULL,
+    [intStatus] int NULL,
+    [intOfflineTerminalId] int NULL,
+    [strAssignedUser] nvarchar(100) NULL,
+    [dteSessionDate] datetime NULL,
+    [strTerminal] nvarchar(100) NULL,
+    [uidSessionID] uniqueidentifier NULL,
+    [decOvSht] decimal(19,4) NULL DEFAULT 0,
+    [dteCashedOut] datetime NULL,
+    [decCloseVal] decimal(19,4) NULL DEFAULT 0,
+    [decCurrentVal] decimal(19,4) NULL DEFAULT 0,
+    [decOpenVal] decimal(19,4) NULL DEFAULT 0,
+    [dteClosed] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCubeViews] (
+    [strViewName] nvarchar(100) NOT NULL,
+    [strSQLViewName] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitCustomView] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCubeViews] PRIMARY KEY ([strViewName])
+)
+GO
+
+CREATE TABLE [dbo].[tblUsersCubes] (
+    [strUserName] nvarchar(100) NULL,
+    [strCubeName] nvarchar(100) NULL,
+    [blnIsAvailable] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCubeTracking] (
+    [strViewName] nvarchar(100) NULL,
+    [strCubeName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intType] tinyint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountF] (
+    [intGLNumber] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsDeptB] (
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsDeptBLY] (
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsDeptHist] (
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [uidYearID] uniqueidentifier NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strAcctDept] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsDeptLY] (
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [strAcctDept] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountSets] (
+    [strAcctSet] nvarchar(100) NULL,
+    [intGLAsset] nvarchar(50) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [blnInactive] bit NULL DEFAULT 0,
+    [blnService] bit NULL DEFAULT 0,
+    [blnBuyout] bit NULL DEFAULT 0,
+    [intGLRevenue] nvarchar(50) NULL,
+    [intGLExpCOGS] nvarchar(50) NULL,
+    [intGLVariance] nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountsHist2] (
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [intAccClass] int NULL,
+    [intAccType] int NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [uidYearID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAccountType] (
+    [strAcctType] nvarchar(100) NULL,
+    [intAcctTypeID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAcctBudgetsLY] (
+    [intGLNumber] nvarchar(50) NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblApprovalsDocLimit] (
+    [intApproverGroupId] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intApproverType] int NULL,
+    [DocLimitIncl] nvarchar(100) NULL,
+    [strPreferredNotification] nvarchar(100) NULL,
+    [PreferredNotification] nvarchar(100) NULL,
+    [priorityLevel] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblApprovalsNotifications] (
+    [col1] nvarchar(255) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [intApproverType] int NULL,
+    [intNotificationType] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblApproversVendEmpLimits] (
+    [strVendorEmpName] nvarchar(255) NULL,
+    [intApproverType] int NULL,
+    [strVendorName] nvarchar(255) NULL,
+    [MonthlyDeptLimitIncl] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblAuthorizeReasons] (
+    [strAuthReasonCode] nvarchar(100) NULL,
+    [strAuthReasonDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblAutoComplete] (
+    [intField] int NULL,
+    [strValue] nvarchar(100) NULL,
+    [intModule] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerAllocations] (
+    [strBMDocID] nvarchar(100) NULL,
+    [lngAllocationID] nvarchar(100) NULL,
+    [lngBatchDTLineNo] nvarchar(100) NULL,
+    [strCuVe] nvarchar(100) NULL,
+    [decReceiptAmount] nvarchar(100) NULL,
+    [dteDate] nvarchar(100) NULL,
+    [decVarianceHome] nvarchar(100) NULL,
+    [decActualPrepayAmountHome] nvarchar(100) NULL,
+    [decAcutalAPAmountHome] nvarchar(100) NULL,
+    [intCustTransID] nvarchar(100) NULL,
+    [decDiscountAvailable] nvarchar(100) NULL,
+    [decDiscountAvailableHome] nvarchar(100) NULL,
+    [decDiscountTaken] nvarchar(100) NULL,
+    [decDiscountTakenHome] nvarchar(100) NULL,
+    [intCustTransType] nvarchar(100) NULL,
+    [decDueAmountExcl] nvarchar(100) NULL,
+    [decDueAmountIncl] nvarchar(100) NULL,
+    [decDueAmountHomeIncl] nvarchar(100) NULL,
+    [decOriginalAmountIncl] nvarchar(100) NULL,
+    [decOriginalAmountHomeIncl] nvarchar(100) NULL,
+    [decOriginalAmount] nvarchar(100) NULL,
+    [decOriginalAmountExcl] nvarchar(100) NULL,
+    [decTax] nvarchar(100) NULL,
+    [strOrderNumber] nvarchar(100) NULL,
+    [strDocumentNumber] nvarchar(100) NULL,
+    [strJournalNumber] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decReceiptsAmount] nvarchar(100) NULL,
+    [decWithholdingTax] nvarchar(100) NULL,
+    [decPaymentAmtExcl] nvarchar(100) NULL,
+    [strParentCuVe] nvarchar(100) NULL,
+    [strVendCustType] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerBatch] (
+    [strBMDocID] nvarchar(100) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [dteDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerBatchDT] (
+    [lngJourID] bigint NULL,
+    [strCuVeGeInID] nvarchar(100) NULL,
+    [intLineNo] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [decLineTotInc] nvarchar(100) NULL,
+    [strBMDocID] nvarchar(100) NULL,
+    [strAccountType] nvarchar(100) NULL,
+    [bitIsForeign] nvarchar(100) NULL,
+    [bitPosted] nvarchar(100) NULL,
+    [strDocumentType] nvarchar(100) NULL,
+    [intDept] nvarchar(100) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [lngGroupId] nvarchar(100) NULL,
+    [strSource] nvarchar(100) NULL,
+    [decDebits] nvarchar(100) NULL,
+    [decCredits] nvarchar(100) NULL,
+    [decLineTotExc] nvarchar(100) NULL,
+    [decLineTaxAmt] nvarchar(100) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] nvarchar(100) NULL,
+    [decDebitsF] nvarchar(100) NULL,
+    [decCreditsF] nvarchar(100) NULL,
+    [decLineTotExcF] nvarchar(100) NULL,
+    [decLineTaxAmtF] nvarchar(100) NULL,
+    [decLineTotIncF] nvarchar(100) NULL,
+    [strJEDocID] nvarchar(100) NULL,
+    [bitIsWHT] bit NULL DEFAULT 0,
+    [decLineWHTTaxCode] decimal(19,4) NULL DEFAULT 0,
+    [decLineWHTPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineWHTAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineWHTAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitIsWHTManualAmt] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerBatchDT_1] (
+    [strBMDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerBatchDT_2] (
+    [strBMDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [dteJournalDate] datetime NULL,
+    [strDocumentType] nvarchar(100) NULL,
+    [strAccountType] nvarchar(100) NULL,
+    [strCuVeGeInID] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [lngGroupId] bigint NULL,
+    [strSource] nvarchar(100) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotIncF] decimal(19,4) NULL DEFAULT 0,
+    [bitPosted] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerBatchDT_3] (
+    [strBMDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [dteJournalDate] datetime NULL,
+    [strDocumentType] nvarchar(100) NULL,
+    [strAccountType] nvarchar(100) NULL,
+    [strCuVeGeInID] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [lngGroupId] bigint NULL,
+    [strSource] nvarchar(100) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotIncF] decimal(19,4) NULL DEFAULT 0,
+    [bitPosted] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerBatchDTPrj] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strBMDocID] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblBankManagerBatchDTPrj] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerImports] (
+    [dteDate] datetime NULL,
+    [lngImportedID] bigint NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strStatementDescription] nvarchar(255) NULL,
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strDocumentType] nvarchar(100) NULL,
+    [strAccountType] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [strComment] nvarchar(max) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strMappingName] nvarchar(255) NULL,
+    [lngGroupId] bigint NULL,
+    CONSTRAINT [PK_tblBankManagerImports] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblBankManagerMappings] (
+    [strMappingNameI] nvarchar(255) NULL,
+    [strDocumentTypeI] nvarchar(100) NULL,
+    [strAccountTypeI] nvarchar(100) NULL,
+    [strCustNameI] nvarchar(255) NULL,
+    [strVendNameI] nvarchar(255) NULL,
+    [intGLNumberI] nvarchar(50) NULL,
+    [strCommentI] nvarchar(max) NULL,
+    [strTaxCodeI] nvarchar(100) NULL,
+    [lngPriorityI] bigint NULL,
+    [bitImportComment] bit NULL DEFAULT 0,
+    [strMappingName] nvarchar(255) NULL,
+    [strDocumentType] nvarchar(100) NULL,
+    [strAccountType] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [strTaxCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBankRecTrans] (
+    [strSource] nvarchar(100) NULL,
+    [lngJourID] bigint NULL,
+    [intLineNum] int NULL,
+    [dteJourDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBuyers] (
+    [strBuyerName] nvarchar(255) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strPhone] nvarchar(100) NULL,
+    [strCellPhone] nvarchar(100) NULL,
+    [strFax] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [decYTDSales] decimal(19,4) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [col13] nvarchar(255) NULL,
+    [dteSince] datetime NULL,
+    [strNotes] nvarchar(max) NULL,
+    [col16] nvarchar(255) NULL,
+    [strCountry] nvarchar(100) NULL,
+    [strCountryCode] nvarchar(100) NULL,
+    [strFacebook] nvarchar(100) NULL,
+    [strLinkedIn] nvarchar(100) NULL,
+    [strSkype] nvarchar(100) NULL,
+    [imgPicture] varbinary(max) NULL,
+    [decYTDPurchases] decimal(19,4) NULL DEFAULT 0,
+    [dteUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblBuyersF] (
+    [strBuyerName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCenterAccts] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    CONSTRAINT [PK_tblCenterAccts] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblCenterEnt] (
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intLineNum] int NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCenterEntLY] (
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intLineNum] int NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCenters] (
+    [strLvl1] nvarchar(100) NULL,
+    [strLvl2] nvarchar(100) NULL,
+    [strLvl3] nvarchar(100) NULL,
+    [strLvl4] nvarchar(100) NULL,
+    [strLvl5] nvarchar(100) NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [decPeriod1R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod1E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12E] decimal(19,4) NULL DEFAULT 0,
+    [bitBudgetR] bit NULL DEFAULT 0,
+    [bitBudgetE] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCentersLY] (
+    [decPeriod1R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12R] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod1E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11E] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12E] decimal(19,4) NULL DEFAULT 0,
+    [bitBudgetR] bit NULL DEFAULT 0,
+    [bitBudgetE] bit NULL DEFAULT 0,
+    [uidCenterID] uniqueidentifier NULL,
+    [strLvl1] nvarchar(100) NULL,
+    [strLvl2] nvarchar(100) NULL,
+    [strLvl3] nvarchar(100) NULL,
+    [strLvl4] nvarchar(100) NULL,
+    [strLvl5] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCentersT] (
+    [strTemplate] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCentersTDT] (
+    [strTemplate] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCNApprovalsUserTracking] (
+    [intGroupId] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intApprovalStatus] int NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [rowUpdated] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCNApprovalTracking] (
+    [strCreditReqDocID] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL,
+    [decDocTotalIncl] decimal(19,4) NULL DEFAULT 0,
+    [strDocCreatorUsername] nvarchar(100) NULL,
+    [strApproverUsername] nvarchar(100) NULL,
+    [dteDocCreationDate] datetime NULL,
+    [dteDateofApproval] datetime NULL,
+    [strDeclineReasonCodeText] nvarchar(255) NULL,
+    [blnShowStatus] bit NULL DEFAULT 0,
+    [strNewCNDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCompanyLoc] (
+    [strLocName] nvarchar(255) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strCountry] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblContainers] (
+    [strCntDocID] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [strType] nvarchar(100) NULL,
+    [bitHistoryTrans] bit NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [strTrackingNo] nvarchar(100) NULL,
+    [strWayBillNo] nvarchar(100) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [decTotalValue] decimal(19,4) NULL DEFAULT 0,
+    [decVolW] decimal(19,4) NULL DEFAULT 0,
+    [decVolH] decimal(19,4) NULL DEFAULT 0,
+    [decVolD] decimal(19,4) NULL DEFAULT 0,
+    [decCuVol] decimal(19,4) NULL DEFAULT 0,
+    [decWeight] decimal(19,4) NULL DEFAULT 0,
+    [bitCustMultiple] bit NULL DEFAULT 0,
+    [strDelVehicleCode] nvarchar(100) NULL,
+    [strDelDriverCode] nvarchar(100) NULL,
+    [strDelRouteCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblContainersDT] (
+    [strCntDocID] nvarchar(100) NULL,
+    [strShpDocID] nvarchar(100) NULL,
+    [decTotalValue] decimal(19,4) NULL DEFAULT 0,
+    [decVolW] decimal(19,4) NULL DEFAULT 0,
+    [decVolH] decimal(19,4) NULL DEFAULT 0,
+    [decVolD] decimal(19,4) NULL DEFAULT 0,
+    [decCuVol] decimal(19,4) NULL DEFAULT 0,
+    [decWeight] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblContractBill] (
+    [strContDocID] nvarchar(100) NULL,
+    [dteSystemDate] nvarchar(100) NULL,
+    [dteJournalDate] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strContractTo] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decSubTotal] nvarchar(100) NULL,
+    [decTotal] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [bitPrinted] nvarchar(100) NULL,
+    [bitEmailed] nvarchar(255) NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [strTerm] nvarchar(100) NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [col29] nvarchar(255) NULL,
+    [col30] nvarchar(255) NULL,
+    [strSubFormated] nvarchar(100) NULL,
+    [strTotFormatted] nvarchar(100) NULL,
+    [decDiscPerc] nvarchar(100) NULL,
+    [decDiscAmt] nvarchar(100) NULL,
+    [decDiscAmtF] nvarchar(100) NULL,
+    [strDiscFormated] nvarchar(100) NULL,
+    [strPaidBy] nvarchar(100) NULL,
+    [strDelMetCode] nvarchar(100) NULL,
+    [strContBillType] nvarchar(100) NULL,
+    [blnAllowAnnualIncrease] nvarchar(100) NULL,
+    [intContractPriceIncrease] nvarchar(100) NULL,
+    [col42] nvarchar(255) NULL,
+    [bitInactive] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [decVAT] nvarchar(100) NULL,
+    [bitIsForeign] nvarchar(100) NULL,
+    [col47] nvarchar(255) NULL,
+    [col48] nvarchar(255) NULL,
+    [col49] nvarchar(255) NULL,
+    [col50] nvarchar(255) NULL,
+    [col51] nvarchar(255) NULL,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strOrdDocID] nvarchar(100) NULL,
+    [strVATFormatted] nvarchar(100) NULL,
+    [strDiscFormatted] nvarchar(100) NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [intTotalProcessCount] int NULL,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strDepartment] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblContractBillDT] (
+    [strContDocID] nvarchar(100) NULL,
+    [intLineNo] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decQty] nvarchar(100) NULL,
+    [strUnit] nvarchar(100) NULL,
+    [intType] nvarchar(100) NULL,
+    [decPrice] nvarchar(100) NULL,
+    [decLineTot] nvarchar(100) NULL,
+    [decLineTaxAmt] nvarchar(100) NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] nvarchar(100) NULL,
+    [decLineDiscPerc] nvarchar(100) NULL,
+    [decLineDiscAmt] nvarchar(100) NULL,
+    [decLineDiscAmtF] nvarchar(100) NULL,
+    [bitDiscountTax] nvarchar(100) NULL,
+    [strContBillType] nvarchar(100) NULL,
+    [blnAllowAnnualIncrease] nvarchar(100) NULL,
+    [intContractPriceIncrease] nvarchar(100) NULL,
+    [col23] nvarchar(255) NULL,
+    [dtpSetUpDate] nvarchar(100) NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [intBillingMethod] int NULL,
+    [bitDelCost] bit NULL DEFAULT 0,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [strBillingFrequncy] nvarchar(100) NULL,
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblContractInvoiceDocSplitPmt] (
+    [strContDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCreditNoteReasons] (
+    [strCNReasonCode] nvarchar(100) NULL,
+    [strCNReasonDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCubes] (
+    [strCubeName] nvarchar(255) NULL,
+    [bitCustomCube] bit NULL DEFAULT 0,
+    [strViewName] nvarchar(255) NULL,
+    [strViewDefinition] nvarchar(100) NULL,
+    [blnIsAvailable] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCurrencyDict] (
+    [strCurrency] nvarchar(100) NULL,
+    [strCurrName] nvarchar(255) NULL,
+    [strCurrSymbol] nvarchar(100) NULL,
+    [bitTrailingSymb] bit NULL DEFAULT 0,
+    [strThousSymb] nvarchar(100) NULL,
+    [strDecSymb] nvarchar(100) NULL,
+    [intDecimals] int NULL,
+    [strCentsName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCust] (
+    [strCustName] nvarchar(255) NULL,
+    [strCustDesc] nvarchar(255) NULL,
+    [strEmailStat] nvarchar(255) NULL,
+    [strCustCategory] nvarchar(100) NULL,
+    [strPricelist] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerCat] (
+    [col1] nvarchar(255) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitIsHP] bit NULL DEFAULT 0,
+    [decISDefDep] decimal(19,4) NULL DEFAULT 0,
+    [decISDefIns] decimal(19,4) NULL DEFAULT 0,
+    [decISDefFinChrge] decimal(19,4) NULL DEFAULT 0,
+    [strInstallSaleFC] nvarchar(100) NULL,
+    [strInstallSaleTaxCode] nvarchar(100) NULL,
+    [intArrPenalty] int NULL,
+    [col11] nvarchar(255) NULL,
+    [strCustCategory] nvarchar(100) NULL,
+    [decArrPenalty] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerCenter] (
+    [strCustName] nvarchar(255) NULL,
+    [uidCenterID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerEx] (
+    [strCustName] nvarchar(255) NULL,
+    [strTaxName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerExWT] (
+    [strCustName] nvarchar(255) NULL,
+    [strTaxName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerF] (
+    [strCustName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerLoc] (
+    [strCustName] nvarchar(255) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strCountry] nvarchar(100) NULL,
+    [strDelRouteCode] nvarchar(100) NULL,
+    [strCountryCode] nvarchar(100) NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [strDelRouteMethod] nvarchar(100) NULL,
+    [decDistance] decimal(19,4) NULL DEFAULT 0,
+    [strNumber] nvarchar(100) NULL,
+    [col15] nvarchar(255) NULL,
+    [strDelMethodCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomerSales] (
+    [strSalesName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustomersT] (
+    [strCustName] nvarchar(255) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [col5] nvarchar(255) NULL,
+    [col6] nvarchar(255) NULL,
+    [col7] nvarchar(255) NULL,
+    [col8] nvarchar(255) NULL,
+    [col9] nvarchar(255) NULL,
+    [col10] nvarchar(255) NULL,
+    [col11] nvarchar(255) NULL,
+    [col12] nvarchar(255) NULL,
+    [col13] nvarchar(255) NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCustPay] (
+    [lngCustPayID] bigint NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [lngJourID] bigint NULL,
+    [strCustID] nvarchar(100) NULL,
+    [strSource] nvarchar(100) NULL,
+    [intBankAcct] int NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [bitReversed] bit NULL DEFAULT 0,
+    [bitReversal] bit NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL,
+    [intPayBy] int NULL,
+    [decDeposit] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [decDepositF] decimal(19,4) NULL DEFAULT 0,
+    [bitFromInvPaymt] bit NULL DEFAULT 0,
+    [blnForeignBank] bit NULL DEFAULT 0,
+    [decBankExchange] decimal(19,4) NULL DEFAULT 0,
+    [strBankCurrency] nvarchar(100) NULL,
+    [decBankAmount] decimal(19,4) NULL DEFAULT 0,
+    [decBankAmountF] decimal(19,4) NULL DEFAULT 0,
+    [col27] nvarchar(255) NULL,
+    [col28] nvarchar(255) NULL,
+    [col29] nvarchar(255) NULL,
+    [col30] nvarchar(255) NULL,
+    [strPaidBy] nvarchar(100) NULL,
+    [col32] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strWHTaxCode] nvarchar(100) NULL,
+    [decWHPerc] decimal(19,4) NULL DEFAULT 0,
+    [decWHAmt] decimal(19,4) NULL DEFAULT 0,
+    [decWHAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitPrinted] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCustRpt] (
+    [intModule] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCustTrans] (
+    [lngCustTrID] bigint NULL,
+    [strCustID] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [strInvDepNumber] nvarchar(100) NULL,
+    [strSoNumber] nvarchar(100) NULL,
+    [intTransType] int NULL,
+    [decInvAmount] decimal(19,4) NULL DEFAULT 0,
+    [decInvAmountF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitDocReRated] bit NULL DEFAULT 0,
+    [dteReRated] datetime NULL,
+    [decReRateCumltveValue] decimal(19,4) NULL DEFAULT 0,
+    [bitSettled] bit NULL DEFAULT 0,
+    [decDiscAvail] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAvailF] decimal(19,4) NULL DEFAULT 0,
+    [dteDiscExpires] datetime NULL,
+    [dteDueDate] datetime NULL,
+    [strJEDocID] nvarchar(100) NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [intDocType] tinyint NULL,
+    [bitCleared] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblCustTransDT] (
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngCustTrID] bigint NULL,
+    [bitReversed] bit NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [lngCustPayID] bigint NULL,
+    [intTransType] int NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decAmtOwingAtTime] decimal(19,4) NULL DEFAULT 0,
+    [dteIntDate] datetime NULL,
+    [decAmtOwingAtTimeF] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCustTransDT] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblCycles] (
+    [strCycName] nvarchar(255) NULL,
+    [strReference] nvarchar(100) NULL,
+    [dteLastProcDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCyclesC] (
+    [strCycName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCyclesI] (
+    [strCycName] nvarchar(255) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decPrice] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryDrivers] (
+    [strDelDriverCode] nvarchar(100) NULL,
+    [strDelDriverDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryMethodRateBilling] (
+    [intDeliveryMethodRateBilling] int NULL,
+    [intDelMethodRateService] int NULL,
+    [decFrom] decimal(19,4) NULL DEFAULT 0,
+    [decTo] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryMethodRatesServices] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [intBillingMethod] int NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [decMinCharge] decimal(19,4) NULL DEFAULT 0,
+    [intDeliveryRateType] int NULL,
+    [intDelMethodRateService] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryMethods] (
+    [strDelMethodCode] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitDisplay] bit NULL DEFAULT 0,
+    [bitEnableEnviron] bit NULL DEFAULT 0,
+    [bitSalesInvoice] bit NULL DEFAULT 0,
+    [bitSalesOrder] bit NULL DEFAULT 0,
+    [strCourierServiceType] nvarchar(100) NULL,
+    [strCourierOpt] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryRoutes] (
+    [strDelRouteCode] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strDelRouteDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryVehicles] (
+    [strDelVehicleCode] nvarchar(100) NULL,
+    [strDelVehicleDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeposits] (
+    [strDepDocID] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decCashTotal] decimal(19,4) NULL DEFAULT 0,
+    [decCheqTotal] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intDept] int NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDepositsA] (
+    [intGLNumber] nvarchar(50) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strDepDocID] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblDepositsCA] (
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strDepDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDepositsCK] (
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strDepDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDepositSlipsD] (
+    [decDemon] decimal(19,4) NULL DEFAULT 0,
+    [txtDenomName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDepreciationHistoryTracking] (
+    [dteEditedDateTime] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [dteDepreciationDate] datetime NULL,
+    [decOtherValue1_OldValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue1_NewValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue2_OldValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue2_NewValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue3_OldValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue3_NewValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue4_OldValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue4_NewValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue5_OldValue] decimal(19,4) NULL DEFAULT 0,
+    [decOtherValue5_NewValue] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDiscountMatrix] (
+    [decDiscount] decimal(19,4) NULL DEFAULT 0,
+    [strCustCategory] nvarchar(100) NULL,
+    [strInvCategory] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEFDRegisterConfigKenya] (
+    [intKenyaConfigurationType] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEFDRegisterSettings] (
+    [bitZambiaCustomerVATRequired] bit NULL DEFAULT 0,
+    [intZambiaCustomerVATLength] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEmpFingerprints] (
+    [strEmpNumber] nvarchar(100) NULL,
+    [imgData] varbinary(max) NULL,
+    [bitDefaultImage] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL,
+    [imgTemplateData1] varbinary(max) NULL,
+    [imgTemplateData2] varbinary(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEmployeeCenter] (
+    [strEmpNumber] nvarchar(100) NULL,
+    [uidCenterID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEmployees] (
+    [strEmpNumber] nvarchar(100) NULL,
+    [strEmpName] nvarchar(255) NULL,
+    [strTitle] nvarchar(100) NULL,
+    [strSurname] nvarchar(100) NULL,
+    [strTagNo] nvarchar(100) NULL,
+    [strTelNo] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [intDeptID] int NULL,
+    [strDefaultApprover] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [col11] nvarchar(255) NULL,
+    [dteSince] datetime NULL,
+    [col13] nvarchar(255) NULL,
+    [dteInactiveDate] datetime NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [strCustNumber] nvarchar(100) NULL,
+    [imgEmpPhoto] varbinary(max) NULL,
+    [lngProfileId] bigint NULL,
+    [dteBudgetDate] datetime NULL,
+    [bitNonBudgetRefNo] bit NULL DEFAULT 0,
+    [strPinNo] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [dteLastUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEmpMaterialIssueProfile] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strName] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblEmpMaterialIssueProfile] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblEnquiryCols] (
+    [strUserName] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [strValues] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblFiles] (
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblForms] (
+    [strPO] nvarchar(100) NULL,
+    [strPI] nvarchar(100) NULL,
+    [strQu] nvarchar(100) NULL,
+    [strSO] nvarchar(100) NULL,
+    [strIN] nvarchar(100) NULL,
+    [strDN] nvarchar(100) NULL,
+    [strST] nvarchar(100) NULL,
+    [strRC] nvarchar(100) NULL,
+    [strRM] nvarchar(100) NULL,
+    [col10] nvarchar(255) NULL,
+    [col11] nvarchar(255) NULL,
+    [col12] nvarchar(255) NULL,
+    [col13] nvarchar(255) NULL,
+    [col14] nvarchar(255) NULL,
+    [col15] nvarchar(255) NULL,
+    [col16] nvarchar(255) NULL,
+    [col17] nvarchar(255) NULL,
+    [col18] nvarchar(255) NULL,
+    [col19] nvarchar(255) NULL,
+    [col20] nvarchar(255) NULL,
+    [col21] nvarchar(255) NULL,
+    [col22] nvarchar(255) NULL,
+    [strGR] nvarchar(100) NULL,
+    [strLBL] nvarchar(100) NULL,
+    [strTK] nvarchar(100) NULL,
+    [strSP] nvarchar(100) NULL,
+    [strSH] nvarchar(100) NULL,
+    [strMS] nvarchar(100) NULL,
+    [strSHLBL] nvarchar(100) NULL,
+    [strMSLBL] nvarchar(100) NULL,
+    [strColFrm1] nvarchar(100) NULL,
+    [strColFrm2] nvarchar(100) NULL,
+    [strColFrm3] nvarchar(100) NULL,
+    [strQs2] nvarchar(100) NULL,
+    [strQs3] nvarchar(100) NULL,
+    [strQs4] nvarchar(100) NULL,
+    [strQs5] nvarchar(100) NULL,
+    [strCR] nvarchar(100) NULL,
+    [strInvPL] nvarchar(100) NULL,
+    [strRMApproved] nvarchar(100) NULL,
+    [col41] nvarchar(255) NULL,
+    [col42] nvarchar(255) NULL,
+    [col43] nvarchar(255) NULL,
+    [col44] nvarchar(255) NULL,
+    [col45] nvarchar(255) NULL,
+    [col46] nvarchar(255) NULL,
+    [col47] nvarchar(255) NULL,
+    [col48] nvarchar(255) NULL,
+    [col49] nvarchar(255) NULL,
+    [col50] nvarchar(255) NULL,
+    [col51] nvarchar(255) NULL,
+    [col52] nvarchar(255) NULL,
+    [col53] nvarchar(255) NULL,
+    [col54] nvarchar(255) NULL,
+    [col55] nvarchar(255) NULL,
+    [col56] nvarchar(255) NULL,
+    [col57] nvarchar(255) NULL,
+    [col58] nvarchar(255) NULL,
+    [col59] nvarchar(255) NULL,
+    [bitShowTotalsOnDocTK] bit NULL DEFAULT 0,
+    [bitShowTotalsOnDocSP] bit NULL DEFAULT 0,
+    [strRFQ] nvarchar(100) NULL,
+    [strInvADJ] nvarchar(100) NULL,
+    [strInvTRF] nvarchar(100) NULL,
+    [strVoucher] nvarchar(100) NULL,
+    [strDA] nvarchar(100) NULL,
+    [col67] nvarchar(255) NULL,
+    [strRecMsgOverdueInvoices] nvarchar(100) NULL,
+    [strManJob] nvarchar(100) NULL,
+    [strManWIP] nvarchar(100) NULL,
+    [strInvWO] nvarchar(100) NULL,
+    [strInvIntReq] nvarchar(100) NULL,
+    [strInvIssReq] nvarchar(100) NULL,
+    [strHP] nvarchar(100) NULL,
+    [strOSOS] nvarchar(100) NULL,
+    [strRecMsgOSOS] nvarchar(100) NULL,
+    [strHPCS] nvarchar(100) NULL,
+    [col78] nvarchar(255) NULL,
+    [col79] nvarchar(255) NULL,
+    [col80] nvarchar(255) NULL,
+    [col81] nvarchar(255) NULL,
+    [col82] nvarchar(255) NULL,
+    [col83] nvarchar(255) NULL,
+    [col84] nvarchar(255) NULL,
+    [col85] nvarchar(255) NULL,
+    [strInvBT] nvarchar(100) NULL,
+    [strInvBTO] nvarchar(100) NULL,
+    [strInvBTR] nvarchar(100) NULL,
+    [bitGlobal] bit NULL DEFAULT 0,
+    [strMachine] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblFormsDocs] (
+    [strForm] nvarchar(100) NULL,
+    [strName] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [strMachine] nvarchar(100) NULL,
+    [bitGlobal] bit NULL DEFAULT 0,
+    [strPrinter] nvarchar(100) NULL,
+    [bitDocDefault] bit NULL DEFAULT 0,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblFormsDocs] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblFormsLabelDocs] (
+    [bitGlobal] bit NULL DEFAULT 0,
+    [strMachine] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblFormsP] (
+    [strPO] nvarchar(100) NULL,
+    [strPI] nvarchar(100) NULL,
+    [strQu] nvarchar(100) NULL,
+    [strSO] nvarchar(100) NULL,
+    [strIN] nvarchar(100) NULL,
+    [strDN] nvarchar(100) NULL,
+    [strST] nvarchar(100) NULL,
+    [strRC] nvarchar(100) NULL,
+    [strRM] nvarchar(100) NULL,
+    [col10] nvarchar(255) NULL,
+    [col11] nvarchar(255) NULL,
+    [col12] nvarchar(255) NULL,
+    [col13] nvarchar(255) NULL,
+    [col14] nvarchar(255) NULL,
+    [col15] nvarchar(255) NULL,
+    [strMachine] nvarchar(100) NULL,
+    [col17] nvarchar(255) NULL,
+    [col18] nvarchar(255) NULL,
+    [col19] nvarchar(255) NULL,
+    [strGR] nvarchar(100) NULL,
+    [strLBL] nvarchar(100) NULL,
+    [strTK] nvarchar(100) NULL,
+    [strSP] nvarchar(100) NULL,
+    [strSH] nvarchar(100) NULL,
+    [strMS] nvarchar(100) NULL,
+    [strSHLBL] nvarchar(100) NULL,
+    [strMSLBL] nvarchar(100) NULL,
+    [strColFrm1] nvarchar(100) NULL,
+    [strColFrm2] nvarchar(100) NULL,
+    [strColFrm3] nvarchar(100) NULL,
+    [strQs2] nvarchar(100) NULL,
+    [strQs3] nvarchar(100) NULL,
+    [strQs4] nvarchar(100) NULL,
+    [strQs5] nvarchar(100) NULL,
+    [strCR] nvarchar(100) NULL,
+    [strInvPL] nvarchar(100) NULL,
+    [strRMApproved] nvarchar(100) NULL,
+    [strRFQ] nvarchar(100) NULL,
+    [strInvADJ] nvarchar(100) NULL,
+    [strInvTRF] nvarchar(100) NULL,
+    [strVoucher] nvarchar(100) NULL,
+    [strDA] nvarchar(100) NULL,
+    [strManJob] nvarchar(100) NULL,
+    [strManWIP] nvarchar(100) NULL,
+    [strInvWO] nvarchar(100) NULL,
+    [strInvIntReq] nvarchar(100) NULL,
+    [strInvIssReq] nvarchar(100) NULL,
+    [strHP] nvarchar(100) NULL,
+    [col49] nvarchar(255) NULL,
+    [col50] nvarchar(255) NULL,
+    [col51] nvarchar(255) NULL,
+    [col52] nvarchar(255) NULL,
+    [col53] nvarchar(255) NULL,
+    [col54] nvarchar(255) NULL,
+    [col55] nvarchar(255) NULL,
+    [col56] nvarchar(255) NULL,
+    [col57] nvarchar(255) NULL,
+    [col58] nvarchar(255) NULL,
+    [strInvBT] nvarchar(100) NULL,
+    [strInvBTO] nvarchar(100) NULL,
+    [strInvBTR] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblFormsPTBL] (
+    [strMachine] nvarchar(100) NULL,
+    [strUser] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [bitUseDefault] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblGLApprovalsUserTracking] (
+    [strUserName] nvarchar(255) NULL,
+    [intGroupId] int NULL,
+    [strOrdGLDocID] nvarchar(100) NULL,
+    [intApprovalStatus] int NULL,
+    [rowUpdated] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblGLApprovalTracking] (
+    [strGLDocID] nvarchar(100) NULL,
+    [strNewGLDocID] nvarchar(100) NULL,
+    [strApproverUsername] nvarchar(100) NULL,
+    [blnShowStatus] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblIntBillTracking] (
+    [strCustName] nvarchar(255) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [lngIntBillTrackID] bigint NULL,
+    [dteIntRunDate] datetime NULL,
+    [decIntSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decIntVAT] decimal(19,4) NULL DEFAULT 0,
+    [decIntTotal] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblIntBillTrackingDT] (
+    [strDocNumber] nvarchar(100) NULL,
+    [dteIntFromDate] datetime NULL,
+    [decDocAmount] decimal(19,4) NULL DEFAULT 0,
+    [intIntDays] int NULL,
+    [decIntAmtExcl] decimal(19,4) NULL DEFAULT 0,
+    [decIntAmtTax] decimal(19,4) NULL DEFAULT 0,
+    [decIntAmtIncl] decimal(19,4) NULL DEFAULT 0,
+    [lngIntBillTrackID] bigint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAdjDoc] (
+    [strAdjDocID] nvarchar(100) NULL,
+    [intAdjDocID] int NULL,
+    [lngInvTrackID] bigint NULL,
+    [lngJourID] bigint NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [strComment] nvarchar(max) NULL,
+    [intAccount] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strFileName] nvarchar(255) NULL,
+    [bitRevaluation] bit NULL DEFAULT 0,
+    [bitStockCount] bit NULL DEFAULT 0,
+    [bitActual] bit NULL DEFAULT 0,
+    [bitSetQtyZero] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAdjDocDT] (
+    [strAdjDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngBinId] bigint NULL,
+    [decOnHand] decimal(19,4) NULL DEFAULT 0,
+    [decValue] decimal(19,4) NULL DEFAULT 0,
+    [decNewValue] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAdjDocDTPrj] (
+    [strAdjDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAdjDocDTSerial] (
+    [strAdjDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [intSerialLotType] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngBinId] bigint NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblInvAdjDocDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAsmDoc] (
+    [intAccount] nvarchar(100) NULL,
+    [strAsmDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strComment] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAsmDocDT] (
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strAsmDocID] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [bitComponents] bit NULL DEFAULT 0,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [decReqQty] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [intDocId] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvAsmDocDTSerial] (
+    [strAsmDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngBinID] bigint NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [bitComponents] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvBOM] (
+    [strLocName] nvarchar(255) NULL,
+    [intQtyToUse] decimal(19,4) NULL DEFAULT 0,
+    [strPartNumber] nvarchar(100) NULL,
+    [strPartItemNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvContainers] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strPartItemNumber] nvarchar(100) NULL,
+    [decQuantity] decimal(19,4) NULL DEFAULT 0,
+    [bitRoundUp] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvCustomer] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strItemCode] nvarchar(100) NULL,
+    [strItemDesc] nvarchar(255) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblInvCustomer] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvDescription] (
+    [strDescription] nvarchar(255) NULL,
+    [intOrder] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvDescriptionAutoComplete] (
+    [strValue] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvDescriptionList] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strDescriptionValue] nvarchar(255) NULL,
+    [intDescriptionOrder] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvEx] (
+    [strTaxName] nvarchar(255) NULL,
+    [strPartNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvF] (
+    [strFileName] nvarchar(255) NULL,
+    [imgFile] varbinary(max) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [strPartNumber] nvarchar(100) NULL,
+    [intAttachOn] int NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvGroupSubCat] (
+    [strParentCategory] nvarchar(100) NULL,
+    [strParentSubCategory] nvarchar(100) NULL,
+    [strCategory] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strCatDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvImg] (
+    [strPartNumber] nvarchar(100) NULL,
+    [bitDefaultImage] bit NULL DEFAULT 0,
+    [imgData] varbinary(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIntReqDoc] (
+    [strInvIssReqDocID] nvarchar(100) NULL,
+    [strInvIntReqDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [intAccount] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strEmpNumber] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [intIntReqDocID] int NULL,
+    [strComment] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIntReqDoc_IRApprovals] (
+    [strInvIntReqDocID] nvarchar(100) NULL,
+    [strSelectedApproverUserName] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIntReqDocDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [strInvIntReqDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strEmpNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIntReqDocDTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [strInvIntReqDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIssReqDoc] (
+    [dteJournalDate] datetime NULL,
+    [strInvIssReqDocID] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL,
+    [strEmpNumber] nvarchar(100) NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [intAccount] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [lngInvTrackID] bigint NULL,
+    [intDept] int NULL,
+    [lngJourID] bigint NULL,
+    [intInvIssReqDocID] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIssReqDocDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strInvIssReqDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [decReqQty] decimal(19,4) NULL DEFAULT 0,
+    [strNonBudgetRefNo] nvarchar(100) NULL,
+    [strEmpNumber] nvarchar(100) NULL,
+    [decBudgetQty] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIssReqDocDTPrj] (
+    [strInvIssReqDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvIssReqDocDTSerial] (
+    [intSerialLotType] int NULL,
+    [lngBinId] bigint NULL,
+    [strInvIssReqDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblInvIssReqDocDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvItemTax] (
+    [bitOverrideTax] bit NULL DEFAULT 0,
+    [bitUseMTV] bit NULL DEFAULT 0,
+    [strPartNumber] nvarchar(100) NULL,
+    [strKenyaItemTaxCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvLoc] (
+    [strLocName] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [bitVendReceive] bit NULL DEFAULT 0,
+    [strDesc] nvarchar(255) NULL,
+    [bitDefault] bit NULL DEFAULT 0,
+    [bitVendReturn] bit NULL DEFAULT 0,
+    [bitCustReturn] bit NULL DEFAULT 0,
+    [bitCustSale] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvLocSec] (
+    [strLocName] nvarchar(255) NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvLotExt] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strLotNumber] nvarchar(100) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    [dteUpdatedDate] datetime NULL,
+    [lngBinId] bigint NULL,
+    [col9] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL,
+    [strBinCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDoc] (
+    [strInvDocID] nvarchar(100) NULL,
+    [lngInvTrackID] bigint NULL,
+    [lngJourID] bigint NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitFromSO] bit NULL DEFAULT 0,
+    [strOrdDocID] nvarchar(100) NULL,
+    [bitHistoryTrans] bit NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [intPaidBy] int NULL,
+    [intAccount] nvarchar(100) NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [bitReserved] bit NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [strSubFormated] nvarchar(100) NULL,
+    [strVATFormatted] nvarchar(100) NULL,
+    [strTotFormatted] nvarchar(100) NULL,
+    [dteField13] datetime NULL,
+    [dteField14] datetime NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strDiscFormatted] nvarchar(100) NULL,
+    [strOrdFQDocID] nvarchar(100) NULL,
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [strCNReasonCode] nvarchar(100) NULL,
+    [bitBookmark] bit NULL DEFAULT 0,
+    [col59] nvarchar(255) NULL,
+    [strPaidBy] nvarchar(100) NULL,
+    [intSentDoc] int NULL,
+    [strVat] nvarchar(100) NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [decTotalWeight] decimal(19,4) NULL DEFAULT 0,
+    [decTotalVolWeight] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCost] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCostF] decimal(19,4) NULL DEFAULT 0,
+    [strDeliveryCostFormatted] nvarchar(100) NULL,
+    [bitShipmentsAuditTrail] bit NULL DEFAULT 0,
+    [col70] nvarchar(255) NULL,
+    [col71] nvarchar(255) NULL,
+    [col72] nvarchar(255) NULL,
+    [col73] nvarchar(255) NULL,
+    [col74] nvarchar(255) NULL,
+    [col75] nvarchar(255) NULL,
+    [col76] nvarchar(255) NULL,
+    [col77] nvarchar(255) NULL,
+    [col78] nvarchar(255) NULL,
+    [col79] nvarchar(255) NULL,
+    [col80] nvarchar(255) NULL,
+    [bitIsFromWorkshop] bit NULL DEFAULT 0,
+    [bitNoPODRequired] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDimensions] (
+    [strInvDocID] nvarchar(100) NULL,
+    [intDocLineNo] int NULL,
+    [intDimLineNo] int NULL,
+    [intDimColNo] int NULL,
+    [decValue] decimal(19,4) NULL DEFAULT 0,
+    [strDimColHeading] nvarchar(100) NULL,
+    [bitVisible] bit NULL DEFAULT 0,
+    [bitAllowEditing] bit NULL DEFAULT 0,
+    [strOrdDADocID] nvarchar(100) NULL,
+    [strOrdDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [strPartExtendedDesc] nvarchar(max) NULL,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [intBillingMethod] int NULL,
+    [bitDelCost] bit NULL DEFAULT 0,
+    [strOrdDADocID] nvarchar(100) NULL,
+    [intDALineNo] int NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decCOGS] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decPriceEaExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDTBOM] (
+    [strPartItemNumber] nvarchar(100) NULL,
+    [decBOMQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intMainLineNo] int NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDTSerial] (
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [intSerialLotType] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocDTVouchers] (
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocP] (
+    [strInvPDocID] nvarchar(100) NULL,
+    [lngInvTrackID] bigint NULL,
+    [lngJourID] bigint NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strVendInvNo] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitFromPO] bit NULL DEFAULT 0,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [strSourceMOP] nvarchar(100) NULL,
+    [bitHistoryTrans] bit NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [intPaidBy] int NULL,
+    [intAccount] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [strSubFormated] nvarchar(100) NULL,
+    [strVATFormatted] nvarchar(100) NULL,
+    [strTotFormatted] nvarchar(100) NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strDiscFormatted] nvarchar(100) NULL,
+    [strOrdFQDocID] nvarchar(100) NULL,
+    [bitFQConvert] bit NULL DEFAULT 0,
+    [bitSOCopy] bit NULL DEFAULT 0,
+    [bitSOCopyMulti] bit NULL DEFAULT 0,
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [bitBookmark] bit NULL DEFAULT 0,
+    [strAddInfo] nvarchar(max) NULL,
+    [strReference] nvarchar(100) NULL,
+    [strPaidBy] nvarchar(100) NULL,
+    [decNetVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [col60] nvarchar(255) NULL,
+    [col61] nvarchar(255) NULL,
+    [col62] nvarchar(255) NULL,
+    [col63] nvarchar(255) NULL,
+    [strBuyerName] nvarchar(255) NULL,
+    [strType] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocParcels] (
+    [strInvDocID] nvarchar(100) NULL,
+    [strReceiverAddr1] nvarchar(255) NULL,
+    [strReceiverAddr2] nvarchar(255) NULL,
+    [strReceiverAddr3] nvarchar(255) NULL,
+    [strReceiverAddr4] nvarchar(255) NULL,
+    [strReceiverAddr5] nvarchar(255) NULL,
+    [strWaybillNo] nvarchar(100) NULL,
+    [decNoOfParcel] decimal(19,4) NULL DEFAULT 0,
+    [decMass] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocParcelsDimensions] (
+    [strInvDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocPDimensions] (
+    [intDimLineNo] int NULL,
+    [intDimColNo] int NULL,
+    [decValue] decimal(19,4) NULL DEFAULT 0,
+    [strDimColHeading] nvarchar(100) NULL,
+    [bitVisible] bit NULL DEFAULT 0,
+    [bitAllowEditing] bit NULL DEFAULT 0,
+    [strInvPDocID] nvarchar(100) NULL,
+    [intDocLineNo] int NULL,
+    [strOrdPGDocID] nvarchar(100) NULL,
+    [strOrdRFQDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocPDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strInvPDocID] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decBuyQty] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [strLocation] nvarchar(100) NULL,
+    [strPartExtendedDesc] nvarchar(max) NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTax] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocPDTAddCosts] (
+    [strInvPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [decTotUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [decAddCost] decimal(19,4) NULL DEFAULT 0,
+    [decTotLandedUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblInvoiceDocPDTAddCosts] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocPDTPrj] (
+    [strInvPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocPDTSerial] (
+    [strInvPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [intSerialLotType] int NULL,
+    [lngBinId] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocREV] (
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intRevisionNumber] int NULL,
+    [intModule] int NULL,
+    [lngEntID] bigint NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strTerm] nvarchar(100) NULL,
+    [strSubFormated] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [strVATFormatted] nvarchar(100) NULL,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [strTotFormatted] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [intPaidBy] int NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [bitCleared] bit NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [dteField13] datetime NULL,
+    [dteField14] datetime NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strDiscFormatted] nvarchar(100) NULL,
+    [strOrdFQDocID] nvarchar(100) NULL,
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [bitBookmark] bit NULL DEFAULT 0,
+    [strCNReasonCode] nvarchar(100) NULL,
+    [bitIsRepair] bit NULL DEFAULT 0,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [decTotalWeight] decimal(19,4) NULL DEFAULT 0,
+    [decTotalVolWeight] decimal(19,4) NULL DEFAULT 0,
+    [strContractTo] nvarchar(100) NULL,
+    [strContBillType] nvarchar(100) NULL,
+    [blnAllowAnnualIncrease] bit NULL DEFAULT 0,
+    [intContractPriceIncrease] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [lngInvTrackID] bigint NULL,
+    [lngJourID] bigint NULL,
+    [bitFromSO] bit NULL DEFAULT 0,
+    [strOrdDocID] nvarchar(100) NULL,
+    [bitHistoryTrans] bit NULL DEFAULT 0,
+    [intAccount] nvarchar(100) NULL,
+    [bitReserved] bit NULL DEFAULT 0,
+    [dteSystemDateTime] datetime NULL,
+    [strPaidBy] nvarchar(100) NULL,
+    [intSentDoc] int NULL,
+    [strVAT] nvarchar(100) NULL,
+    [decDeliveryCost] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCostF] decimal(19,4) NULL DEFAULT 0,
+    [strDeliveryCostFormatted] nvarchar(100) NULL,
+    [dteRevisionDate] datetime NULL,
+    [strUserCreated] nvarchar(100) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [strBoughtFrom] nvarchar(100) NULL,
+    [bitFQConvert] bit NULL DEFAULT 0,
+    [bitSOCopy] bit NULL DEFAULT 0,
+    [bitSOCopyMulti] bit NULL DEFAULT 0,
+    [strVendInvNo] nvarchar(100) NULL,
+    [bitFromPO] bit NULL DEFAULT 0,
+    [decNetItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [decNetVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [strSourceMOP] nvarchar(100) NULL,
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [bitRFQConvert] bit NULL DEFAULT 0,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [strSOReasonCode] nvarchar(100) NULL,
+    [strDelNoteNo] nvarchar(max) NULL,
+    [dtpIncreaseStartDate] nvarchar(100) NULL,
+    [strStoreNumber] nvarchar(100) NULL,
+    [strEDI] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocREVDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngEntID] bigint NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decQtyRemaining] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decPriceEaExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL,
+    [decStockQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [strPartExtendedDesc] nvarchar(max) NULL,
+    [decBuyoutCost] decimal(19,4) NULL DEFAULT 0,
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [bitContainerItem] bit NULL DEFAULT 0,
+    [uidTransactionFieldID] uniqueidentifier NULL,
+    [decStandardCost] decimal(19,4) NULL DEFAULT 0,
+    [decLastPPUnit] decimal(19,4) NULL DEFAULT 0,
+    [decCOGS] decimal(19,4) NULL DEFAULT 0,
+    [decSOQty] decimal(19,4) NULL DEFAULT 0,
+    [decSOQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decBuyQty] decimal(19,4) NULL DEFAULT 0,
+    [decBuyQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [strBuyUnit] nvarchar(100) NULL,
+    [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTax] decimal(19,4) NULL DEFAULT 0,
+    [strOrdSODocID] nvarchar(100) NULL,
+    [intStatus] int NULL,
+    [strContBillType] nvarchar(100) NULL,
+    [blnAllowAnnualIncrease] bit NULL DEFAULT 0,
+    [intContractPriceIncrease] nvarchar(100) NULL,
+    [dtpIncreaseStartDate] nvarchar(100) NULL,
+    [dtpSetUpDate] nvarchar(100) NULL,
+    [dtpActivationDate] nvarchar(100) NULL,
+    [dtpTerminationDate] nvarchar(100) NULL,
+    [dtpExpirationDate] nvarchar(100) NULL,
+    [dtpBillingSchduleStart] nvarchar(100) NULL,
+    [strBillingFrequncy] nvarchar(100) NULL,
+    [dtpLastBillDate] nvarchar(100) NULL,
+    [dtpNextBillDate] nvarchar(100) NULL,
+    [dtpNextInvoiceDate] nvarchar(100) NULL,
+    [bitDelCost] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvoiceDocSplitPmt] (
+    [strInvDocID] nvarchar(100) NULL,
+    [strPaymentTypeName] nvarchar(255) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvPriceTracking] (
+    [dteUpdatedDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strSource] nvarchar(100) NULL,
+    [decPriceFrom] decimal(19,4) NULL DEFAULT 0,
+    [decPriceTo] decimal(19,4) NULL DEFAULT 0,
+    [strPartNumber] nvarchar(100) NULL,
+    [strPricelist] nvarchar(100) NULL,
+    [uidPriceBasedID] uniqueidentifier NULL,
+    [lngInvPriceTrackID] bigint NULL,
+    [decPromotionalPriceFrom] decimal(19,4) NULL DEFAULT 0,
+    [decPromotionalPriceTo] decimal(19,4) NULL DEFAULT 0,
+    [dtePromotionalPriceStartDateFrom] datetime NULL,
+    [dtePromotionalPriceStartDateTo] datetime NULL,
+    [dtePromotionalPriceEndDateFrom] datetime NULL,
+    [dtePromotionalPriceEndDateTo] datetime NULL,
+    [bitPromotionalPriceStatusFrom] bit NULL DEFAULT 0,
+    [bitPromotionalPriceStatusTo] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvPurchaseTargetBudgetInfo] (
+    [strTransactionType] nvarchar(100) NULL,
+    [strDocNumber] nvarchar(100) NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvRepackDoc] (
+    [strRepackDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intRepackDocID] int NULL,
+    [lngInvTrackID] bigint NULL,
+    [lngJourID] bigint NULL,
+    [strComment] nvarchar(max) NULL,
+    [decTotalWeightOriginal] decimal(19,4) NULL DEFAULT 0,
+    [decTotalWeightRepackaged] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strRepackagingReasonCode] nvarchar(100) NULL,
+    [decTotalCostOriginal] decimal(19,4) NULL DEFAULT 0,
+    [decTotalCostRepackaged] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvRepackDocDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strRepackDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [bitOriginalItem] bit NULL DEFAULT 0,
+    [decWeight] decimal(19,4) NULL DEFAULT 0,
+    [decTotalWeight] decimal(19,4) NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvRepackDocDTPrj] (
+    [strRepackDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvRepackDocDTSerial] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strRepackDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [bitOriginalItem] bit NULL DEFAULT 0,
+    [strSerialNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    [intSerialLotType] int NULL,
+    CONSTRAINT [PK_tblInvRepackDocDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvSerialExt] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [intStatus] int NULL,
+    [strDocID] nvarchar(100) NULL,
+    [dteUpdatedDate] datetime NULL,
+    [bitDimensionExist] bit NULL DEFAULT 0,
+    [strDimension] nvarchar(100) NULL,
+    [lngBinId] bigint NULL,
+    [col11] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strBinCode] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvSerialTypes] (
+    [strInvSerialType] nvarchar(100) NULL,
+    [bitMethod] bit NULL DEFAULT 0,
+    [bitDimensionExist] bit NULL DEFAULT 0,
+    [bitPrintInv] bit NULL DEFAULT 0,
+    [strBCFlag] nvarchar(100) NULL,
+    [bitBC1Enabled] bit NULL DEFAULT 0,
+    [strBC1Type] nvarchar(100) NULL,
+    [intBC1StartPos] int NULL,
+    [intBC1EndPos] int NULL,
+    [bitBC2Enabled] bit NULL DEFAULT 0,
+    [strBC2Type] nvarchar(100) NULL,
+    [intBC2StartPos] int NULL,
+    [intBC2EndPos] int NULL,
+    [bitBC3Enabled] bit NULL DEFAULT 0,
+    [strBC3Type] nvarchar(100) NULL,
+    [intBC3StartPos] int NULL,
+    [intBC3EndPos] int NULL,
+    [bitBC4Enabled] bit NULL DEFAULT 0,
+    [strBC4Type] nvarchar(100) NULL,
+    [intBC4StartPos] int NULL,
+    [intBC4EndPos] int NULL,
+    [bitBC5Enabled] bit NULL DEFAULT 0,
+    [strBC5Type] nvarchar(100) NULL,
+    [intBC5StartPos] int NULL,
+    [intBC5EndPos] int NULL,
+    [bitBCFormat] bit NULL DEFAULT 0,
+    [bitBCBreakdown] bit NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [intMin] int NULL,
+    [intMax] int NULL,
+    [intFormat] int NULL,
+    [bitTrackExpiryDate] bit NULL DEFAULT 0,
+    [intExpiryDateAuthAD] int NULL,
+    [strDimProCode] nvarchar(100) NULL,
+    [bitAutoCreateLotNumber] bit NULL DEFAULT 0,
+    [intLotNumberStartsFrom] int NULL,
+    [intNextLotNumber] int NULL,
+    [intDaysExpire] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intExpiryDateAuthAS] int NULL,
+    [intExpiryDateAuthDA] int NULL,
+    [bitDPSingleSN] bit NULL DEFAULT 0,
+    [intExpiryDateAuthTR] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvSubCat] (
+    [strCategory] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strParentCategory] nvarchar(100) NULL,
+    [strCatDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTracking] (
+    [lngInvTrackID] bigint NULL,
+    [dteJournalDate] datetime NULL,
+    [intModule] int NULL,
+    [strSource] nvarchar(100) NULL,
+    [strComment] nvarchar(max) NULL,
+    [lngJourID] bigint NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrackingDT] (
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [lngInvTrackID] bigint NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [decValue] decimal(19,4) NULL DEFAULT 0,
+    [decQtyIn] decimal(19,4) NULL DEFAULT 0,
+    [decQtyOut] decimal(19,4) NULL DEFAULT 0,
+    [decValueIn] decimal(19,4) NULL DEFAULT 0,
+    [decValueOut] decimal(19,4) NULL DEFAULT 0,
+    [decRevenue] decimal(19,4) NULL DEFAULT 0,
+    [decCOGS] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [decOnHand] decimal(19,4) NULL DEFAULT 0,
+    [bitNegTrans] bit NULL DEFAULT 0,
+    [decNewOnHand] decimal(19,4) NULL DEFAULT 0,
+    [strSource] nvarchar(100) NULL,
+    [intMainLineNo] int NULL,
+    [bitService] bit NULL DEFAULT 0,
+    [decLastPPUnit] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrackingDTBin] (
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [lngBinId] bigint NULL,
+    [lngInvTrackId] bigint NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrfDoc] (
+    [strInvTrfOrdDocID] nvarchar(100) NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [strToLocName] nvarchar(255) NULL,
+    [strTrfDocID] nvarchar(100) NULL,
+    [intTrfDocID] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strFromLoc] nvarchar(100) NULL,
+    [strToLoc] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [dteRequiredDate] datetime NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [intAccount] nvarchar(100) NULL,
+    [strTrfRecDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrfDocDT] (
+    [decQtyRemaining] decimal(19,4) NULL DEFAULT 0,
+    [strInvTrfOrdDocID] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strTrfDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngFromBinId] bigint NULL,
+    [lngToBinId] bigint NULL,
+    [intBTOLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrfDocDTSerial] (
+    [strTrfDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    CONSTRAINT [PK_tblInvTrfDocDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrfOrdDoc] (
+    [strToLocName] nvarchar(255) NULL,
+    [strInvTrfOrdDocID] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [dteJournalDate] datetime NULL,
+    [dteReceivingDate] datetime NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strTrfDocID] nvarchar(100) NULL,
+    [intAccount] nvarchar(100) NULL,
+    [intTrfOrdDocID] int NULL,
+    [strComment] nvarchar(max) NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [intDept] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvTrfOrdDocDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [decQtyRemaining] decimal(19,4) NULL DEFAULT 0,
+    [strInvTrfOrdDocID] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [decStockQtyRemain] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvUpsell] (
+    [strPartItemNumber] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [bitUseProportionateQty] bit NULL DEFAULT 0,
+    [intQtyToUse] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvVendMapping] (
+    [strVendorName] nvarchar(255) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [strItemCode] nvarchar(100) NULL,
+    [strItemDesc] nvarchar(255) NULL,
+    [intWarrantyDays] int NULL,
+    [decPrice] decimal(19,4) NULL DEFAULT 0,
+    [decLocalPrice] decimal(19,4) NULL DEFAULT 0,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLandedCostFactor] decimal(19,4) NULL DEFAULT 0,
+    [bitPreferred] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblInvWorkCentre] (
+    [strInvWCCode] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [col4] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblInvWorkOrder] (
+    [strInvWODocID] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [dteStartDate] datetime NULL,
+    [dteDueDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strReference] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [bitCleared] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblIRApprovalTracking] (
+    [strDeclineReasonCodeText] nvarchar(255) NULL,
+    [strReqInvDocID] nvarchar(100) NULL,
+    [strApproverUsername] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJobTitles] (
+    [strJobTitle] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblJobTitles] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEnt] (
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [intLineNum] int NULL,
+    [strComment] nvarchar(max) NULL,
+    [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0,
+    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strFormula] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitForeignAcct] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntHist] (
+    [strComment] nvarchar(max) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intLineNum] int NULL,
+    [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0,
+    [intGLNumber] nvarchar(50) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [uidYearID] uniqueidentifier NULL,
+    [intDept] int NULL,
+    [strFormula] nvarchar(100) NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntLY] (
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intLineNum] int NULL,
+    [strComment] nvarchar(max) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [strFormula] nvarchar(100) NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
+    [bitForeignAcct] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDoc] (
+    [strJEDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [strComment] nvarchar(max) NULL,
+    [bitIstobeReversed] bit NULL DEFAULT 0,
+    [dteReverseDate] datetime NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDoc_GLApprovals] (
+    [strJEno] nvarchar(100) NULL,
+    [intGroupId] int NULL,
+    [numGLNApprovalStatus] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocApprovalPending] (
+    [bitPosted] bit NULL DEFAULT 0,
+    [strJENo] nvarchar(100) NULL,
+    [dteDateCreated] datetime NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocApprovalPendingDT] (
+    [strJEno] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [decDebits] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocApprovalPendingDTApplied] (
+    [strCuVeID] nvarchar(100) NULL,
+    [strCuVeDesc] nvarchar(255) NULL,
+    [dteJournalDate] datetime NULL,
+    [strSource] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [strJENo] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strJEDocID] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblJournalEntryDocApprovalPendingDTApplied] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocCB] (
+    [strJEDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [lngJourID] bigint NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocCBDT] (
+    [intGLNumber] nvarchar(50) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [strJEDocID] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [intLineNo] int NULL,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [strLineComment] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocCBDTPrj] (
+    [strJEDocID] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocCBRE] (
+    [strREName] nvarchar(255) NULL,
+    [dteLastProcDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [bitPosted] bit NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocDT] (
+    [intModule] int NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [strCuVeGeID] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strCuVeGeDesc] nvarchar(255) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [strJEDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strLineReference] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocDTApplied] (
+    [strCuVeID] nvarchar(100) NULL,
+    [strCuVeDesc] nvarchar(255) NULL,
+    [dteJournalDate] datetime NULL,
+    [strSource] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [strJEDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblJournalEntryDocDTApplied] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocDTPrj] (
+    [strJEDocID] nvarchar(100) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [intModule] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocRE] (
+    [strREName] nvarchar(255) NULL,
+    [col2] nvarchar(255) NULL,
+    [strComment] nvarchar(max) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitPosted] bit NULL DEFAULT 0,
+    [dteLastProcDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblJournalEntryDocREDT] (
+    [strREName] nvarchar(255) NULL,
+    [intModule] int NULL,
+    [strCuVeGeID] nvarchar(100) NULL,
+    [intGeDept] int NULL,
+    [strCuVeGeDesc] nvarchar(255) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intTaxType] int NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strFormula] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitForeignAcct] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [bitVerified] bit NULL DEFAULT 0,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblKenyaeTIMSItemClassifications] (
+    [strItemClsNm] nvarchar(100) NULL,
+    [strItemClsCd] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblLabelFormsDocs] (
+    [strMachine] nvarchar(100) NULL,
+    [bitGlobal] bit NULL DEFAULT 0,
+    [strName] nvarchar(255) NULL,
+    [strForm] nvarchar(100) NULL,
+    [strPrinter] nvarchar(100) NULL,
+    [bitDocDefault] bit NULL DEFAULT 0,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblLabelFormsDocs] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblLastIDs] (
+    [col1] nvarchar(255) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [col5] nvarchar(255) NULL,
+    [col6] nvarchar(255) NULL,
+    [col7] nvarchar(255) NULL,
+    [col8] nvarchar(255) NULL,
+    [col9] nvarchar(255) NULL,
+    [col10] nvarchar(255) NULL,
+    [col11] nvarchar(255) NULL,
+    [col12] nvarchar(255) NULL,
+    [col13] nvarchar(255) NULL,
+    [col14] nvarchar(255) NULL,
+    [col15] nvarchar(255) NULL,
+    [col16] nvarchar(255) NULL,
+    [col17] nvarchar(255) NULL,
+    [col18] nvarchar(255) NULL,
+    [col19] nvarchar(255) NULL,
+    [col20] nvarchar(255) NULL,
+    [col21] nvarchar(255) NULL,
+    [col22] nvarchar(255) NULL,
+    [col23] nvarchar(255) NULL,
+    [col24] nvarchar(255) NULL,
+    [col25] nvarchar(255) NULL,
+    [col26] nvarchar(255) NULL,
+    [col27] nvarchar(255) NULL,
+    [col28] nvarchar(255) NULL,
+    [col29] nvarchar(255) NULL,
+    [col30] nvarchar(255) NULL,
+    [col31] nvarchar(255) NULL,
+    [col32] nvarchar(255) NULL,
+    [lngGVNumber] bigint NULL,
+    [lngWPNumber] bigint NULL,
+    [lngDPNumber] bigint NULL,
+    [lngMSNumber] bigint NULL,
+    [lngSHNumber] bigint NULL,
+    [lngPYNumber] bigint NULL,
+    [lngRCNumber] bigint NULL,
+    [lngPINumber] bigint NULL,
+    [lngBMNumber] bigint NULL,
+    [lngInvNumber] bigint NULL,
+    [lngSONumber] bigint NULL,
+    [lngQuoteNumber] bigint NULL,
+    [lngPONumber] bigint NULL,
+    [lngDNNumber] bigint NULL,
+    [lngRQNumber] bigint NULL,
+    [lngJBNumber] bigint NULL,
+    [lngJENumber] bigint NULL,
+    [lngGLANumber] bigint NULL,
+    [lngBMINumber] bigint NULL,
+    [lngDANumber] bigint NULL,
+    [lngCNNumber] bigint NULL,
+    [lngCRNumber] bigint NULL,
+    [lngRFQNumber] bigint NULL,
+    [lngCBNumber] bigint NULL,
+    [lngPRONumber] bigint NULL,
+    [lngIWONumber] bigint NULL,
+    [lngPSNumber] bigint NULL,
+    [lngQuSysNumber] bigint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOM] (
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [lngManBOMID] bigint NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitPrintDN] bit NULL DEFAULT 0,
+    [bitPrintInv] bit NULL DEFAULT 0,
+    [strDesc] nvarchar(255) NULL,
+    [dteRevDate] datetime NULL,
+    [strCategory] nvarchar(100) NULL,
+    [dteRowUpdated] datetime NULL,
+    [strAsmDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [blnProforma] bit NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitPrintSO] bit NULL DEFAULT 0,
+    [bitRevision] bit NULL DEFAULT 0,
+    [strFileName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOMCompInv] (
+    [lngManBOMID] bigint NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [col3] nvarchar(255) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [col6] nvarchar(255) NULL,
+    [col7] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [strDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOMCompLab] (
+    [lngManBOMID] bigint NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [col3] nvarchar(255) NULL,
+    [strLabCode] nvarchar(100) NULL,
+    [decVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decVariableRate] decimal(19,4) NULL DEFAULT 0,
+    [decSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decSetupRate] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOMCompMach] (
+    [lngManBOMID] bigint NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [col3] nvarchar(255) NULL,
+    [strMachCode] nvarchar(100) NULL,
+    [decVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decVariableRate] decimal(19,4) NULL DEFAULT 0,
+    [decSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decSetupRate] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOMCompOverhead] (
+    [lngManBOMID] bigint NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [col3] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [col6] nvarchar(255) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [uidCenterID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOMOp] (
+    [lngManBOMID] bigint NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblManBOMOp] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManBOMRemoved] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [dteRevDate] datetime NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJob] (
+    [dteJournalDate] datetime NULL,
+    [intType] tinyint NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [dteRequired] datetime NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteRowUpdated] datetime NULL,
+    [strAsmDocID] nvarchar(100) NULL,
+    [strJobBarCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobByProd] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [decManQty] decimal(19,4) NULL DEFAULT 0,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [dteRevDate] datetime NULL,
+    [strOrdDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobByProdSerial] (
+    [intSerialLotType] int NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    [lngBinID] bigint NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblManJobByProdSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobClose] (
+    [dteSystemDate] datetime NULL,
+    [decManQtyClosed] decimal(19,4) NULL DEFAULT 0,
+    [decManAmount] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [lngJourID] bigint NULL,
+    [dteJournalDate] datetime NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [decManUnitCost] decimal(19,4) NULL DEFAULT 0,
+    [strUserName] nvarchar(255) NULL,
+    [decManQty] decimal(19,4) NULL DEFAULT 0,
+    [decLRC] decimal(19,4) NULL DEFAULT 0,
+    [decActualCost] decimal(19,4) NULL DEFAULT 0,
+    [decStandardCost] decimal(19,4) NULL DEFAULT 0,
+    [bitManStandardCost] bit NULL DEFAULT 0,
+    [strFileName] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblManJobClose] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobCloseBin] (
+    [strInvDocID] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [lngBinID] bigint NULL,
+    CONSTRAINT [PK_tblManJobCloseBin] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobClosePrj] (
+    [strJBDocID] nvarchar(100) NULL,
+    [lngJBID] bigint NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobCompInv] (
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [decManQty] decimal(19,4) NULL DEFAULT 0,
+    [decManAmount] decimal(19,4) NULL DEFAULT 0,
+    [strBOMNumber] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decPPUnit] decimal(19,4) NULL DEFAULT 0,
+    [strWIPDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobCompInvSerial] (
+    [strSerialNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    [intSerialLotType] int NULL,
+    [strWIPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [lngBinId] bigint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobCompLab] (
+    [strLabCode] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [strBOMNumber] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decManVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decVariableRate] decimal(19,4) NULL DEFAULT 0,
+    [decSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decSetupRate] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
+    [decManAmount] decimal(19,4) NULL DEFAULT 0,
+    [decVariableHours] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobCompMach] (
+    [strWCCode] nvarchar(100) NULL,
+    [strMachCode] nvarchar(100) NULL,
+    [decVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decManVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decVariableRate] decimal(19,4) NULL DEFAULT 0,
+    [decSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decSetupRate] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
+    [decManAmount] decimal(19,4) NULL DEFAULT 0,
+    [strBOMNumber] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobCompOverhead] (
+    [intLineNo] int NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [decManAmount] decimal(19,4) NULL DEFAULT 0,
+    [strBOMNumber] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobOp] (
+    [strWCCode] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblManJobOp] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobReversed] (
+    [lngJourID] bigint NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strJBDocIDRev] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManJobTransfer] (
+    [strJBDocID] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strWCCodeFrom] nvarchar(100) NULL,
+    [strWCCodeTo] nvarchar(100) NULL,
+    [intType] tinyint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManLabour] (
+    [strLabCode] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [decVariableHourly] decimal(19,4) NULL DEFAULT 0,
+    [decFixedSetup] decimal(19,4) NULL DEFAULT 0,
+    [decFixedBreakdown] decimal(19,4) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [strType] nvarchar(100) NULL,
+    [strCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManMachinery] (
+    [strMachCode] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [decVariableHourly] decimal(19,4) NULL DEFAULT 0,
+    [decFixedSetup] decimal(19,4) NULL DEFAULT 0,
+    [decFixedBreakdown] decimal(19,4) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [strType] nvarchar(100) NULL,
+    [strCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIP] (
+    [strJBDocID] nvarchar(100) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [strWIPDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [intType] tinyint NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteRowUpdated] datetime NULL,
+    [strFileName] nvarchar(255) NULL,
+    [lngJourID] bigint NULL,
+    CONSTRAINT [PK_tblManWIP] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompInv] (
+    [decPostQty] decimal(19,4) NULL DEFAULT 0,
+    [decReturnQty] decimal(19,4) NULL DEFAULT 0,
+    [decPostAmount] decimal(19,4) NULL DEFAULT 0,
+    [strWIPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [decPostedQty] decimal(19,4) NULL DEFAULT 0,
+    [decBOMQty] decimal(19,4) NULL DEFAULT 0,
+    [strDesc] nvarchar(255) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decPostedAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strBOMNumber] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblManWIPCompInv] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompInvSerial] (
+    [intSerialLotType] int NULL,
+    [strWIPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [lngWIPID] bigint NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    CONSTRAINT [PK_tblManWIPCompInvSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompInvSerialOutSeq] (
+    [strWIPDocID] nvarchar(100) NULL,
+    [strJBDocID] nvarchar(100) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblManWIPCompInvSerialOutSeq] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompLab] (
+    [decPostVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [strWIPDocID] nvarchar(100) NULL,
+    [strLabCode] nvarchar(100) NULL,
+    [strBOMNumber] nvarchar(100) NULL,
+    [decPostSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostAmount] decimal(19,4) NULL DEFAULT 0,
+    [decReturnVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decReturnSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decReturnBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [decVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decVariableRate] decimal(19,4) NULL DEFAULT 0,
+    [decSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decSetupRate] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decPostedVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostedSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostedBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostedAmount] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblManWIPCompLab] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompMach] (
+    [decPostVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [strWIPDocID] nvarchar(100) NULL,
+    [strMachCode] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [decReturnVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decReturnSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decReturnBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostAmount] decimal(19,4) NULL DEFAULT 0,
+    [decVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decVariableRate] decimal(19,4) NULL DEFAULT 0,
+    [decSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decSetupRate] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decPostedVariableHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostedSetupHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostedBreakdownHours] decimal(19,4) NULL DEFAULT 0,
+    [decPostedAmount] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strBOMNumber] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblManWIPCompMach] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPCompOverhead] (
+    [decPostAmount] decimal(19,4) NULL DEFAULT 0,
+    [strWIPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decPostedAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strBOMNumber] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [decIssueAmount] decimal(19,4) NULL DEFAULT 0,
+    [decReturnAmount] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblManWIPCompOverhead] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWIPPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [strWIPDocID] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [strPartNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblManWorkCentre] (
+    [strWCCode] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblManWorkCentreLab] (
+    [strLabCode] nvarchar(100) NULL,
+    [decVariableHourly] decimal(19,4) NULL DEFAULT 0,
+    [decFixedSetup] decimal(19,4) NULL DEFAULT 0,
+    [decFixedBreakdown] decimal(19,4) NULL DEFAULT 0,
+    [strWCCode] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblManWorkCentreLab] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblManWorkCentreMach] (
+    [strMachCode] nvarchar(100) NULL,
+    [decVariableHourly] decimal(19,4) NULL DEFAULT 0,
+    [decFixedSetup] decimal(19,4) NULL DEFAULT 0,
+    [decFixedBreakdown] decimal(19,4) NULL DEFAULT 0,
+    [strWCCode] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblManWorkCentreMach] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblOptBagSize] (
+    [strBagSize] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblOptBagSize] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblOptFields] (
+    [strGL1] nvarchar(100) NULL,
+    [strGL2] nvarchar(100) NULL,
+    [strGL3] nvarchar(100) NULL,
+    [strGL4] nvarchar(100) NULL,
+    [strGL5] nvarchar(100) NULL,
+    [strGL6] nvarchar(100) NULL,
+    [strPay1] nvarchar(100) NULL,
+    [strPay2] nvarchar(100) NULL,
+    [strPay3] nvarchar(100) NULL,
+    [strPay4] nvarchar(100) NULL,
+    [strPay5] nvarchar(100) NULL,
+    [strPay6] nvarchar(100) NULL,
+    [strRec1] nvarchar(100) NULL,
+    [strRec2] nvarchar(100) NULL,
+    [strRec3] nvarchar(100) NULL,
+    [strRec4] nvarchar(100) NULL,
+    [strRec5] nvarchar(100) NULL,
+    [strRec6] nvarchar(100) NULL,
+    [strInv1] nvarchar(100) NULL,
+    [strInv2] nvarchar(100) NULL,
+    [strInv3] nvarchar(100) NULL,
+    [strInv4] nvarchar(100) NULL,
+    [strInv5] nvarchar(100) NULL,
+    [strInv6] nvarchar(100) NULL,
+    [strPayDoc1] nvarchar(100) NULL,
+    [strPayDoc2] nvarchar(100) NULL,
+    [strPayDoc3] nvarchar(100) NULL,
+    [strPayDoc4] nvarchar(100) NULL,
+    [strPayDoc5] nvarchar(100) NULL,
+    [strPayDoc6] nvarchar(100) NULL,
+    [strPayDoc7] nvarchar(100) NULL,
+    [strPayDoc8] nvarchar(100) NULL,
+    [strPayDoc9] nvarchar(100) NULL,
+    [strPayDoc10] nvarchar(100) NULL,
+    [strPayDoc11] nvarchar(100) NULL,
+    [strPayDoc12] nvarchar(100) NULL,
+    [strRecDoc1] nvarchar(100) NULL,
+    [strRecDoc2] nvarchar(100) NULL,
+    [strRecDoc3] nvarchar(100) NULL,
+    [strRecDoc4] nvarchar(100) NULL,
+    [strRecDoc5] nvarchar(100) NULL,
+    [strRecDoc6] nvarchar(100) NULL,
+    [strRecDoc7] nvarchar(100) NULL,
+    [strRecDoc8] nvarchar(100) NULL,
+    [strRecDoc9] nvarchar(100) NULL,
+    [strRecDoc10] nvarchar(100) NULL,
+    [strRecDoc11] nvarchar(100) NULL,
+    [strRecDoc12] nvarchar(100) NULL,
+    [strPay7] nvarchar(100) NULL,
+    [strPay8] nvarchar(100) NULL,
+    [strPay9] nvarchar(100) NULL,
+    [strPay10] nvarchar(100) NULL,
+    [strPay11] nvarchar(100) NULL,
+    [strPay12] nvarchar(100) NULL,
+    [strRec7] nvarchar(100) NULL,
+    [strRec8] nvarchar(100) NULL,
+    [strRec9] nvarchar(100) NULL,
+    [strRec10] nvarchar(100) NULL,
+    [strRec11] nvarchar(100) NULL,
+    [strRec12] nvarchar(100) NULL,
+    [strPayLine1] nvarchar(100) NULL,
+    [strPayLine2] nvarchar(100) NULL,
+    [strPayLine3] nvarchar(100) NULL,
+    [strPayLine4] nvarchar(100) NULL,
+    [strPayLine5] nvarchar(100) NULL,
+    [strPayLine6] nvarchar(100) NULL,
+    [strPayLine7] nvarchar(100) NULL,
+    [strPayLine8] nvarchar(100) NULL,
+    [strPayLine9] nvarchar(100) NULL,
+    [strPayLine10] nvarchar(100) NULL,
+    [strPayLine11] nvarchar(100) NULL,
+    [strPayLine12] nvarchar(100) NULL,
+    [strRecLine1] nvarchar(100) NULL,
+    [strRecLine2] nvarchar(100) NULL,
+    [strRecLine3] nvarchar(100) NULL,
+    [strRecLine4] nvarchar(100) NULL,
+    [strRecLine5] nvarchar(100) NULL,
+    [strRecLine6] nvarchar(100) NULL,
+    [strRecLine7] nvarchar(100) NULL,
+    [strRecLine8] nvarchar(100) NULL,
+    [strRecLine9] nvarchar(100) NULL,
+    [strRecLine10] nvarchar(100) NULL,
+    [strRecLine11] nvarchar(100) NULL,
+    [strRecLine12] nvarchar(100) NULL,
+    [strProj1] nvarchar(100) NULL,
+    [strProj2] nvarchar(100) NULL,
+    [strProj3] nvarchar(100) NULL,
+    [strProj4] nvarchar(100) NULL,
+    [strProj5] nvarchar(100) NULL,
+    [strProj6] nvarchar(100) NULL,
+    [strProj7] nvarchar(100) NULL,
+    [strProj8] nvarchar(100) NULL,
+    [strProj9] nvarchar(100) NULL,
+    [strProj10] nvarchar(100) NULL,
+    [strProj11] nvarchar(100) NULL,
+    [strProj12] nvarchar(100) NULL,
+    [strRecDoc13] nvarchar(100) NULL,
+    [strRecDoc14] nvarchar(100) NULL,
+    [strDelRoute1] nvarchar(100) NULL,
+    [strDelRoute2] nvarchar(100) NULL,
+    [strDelRoute3] nvarchar(100) NULL,
+    [strDelRoute4] nvarchar(100) NULL,
+    [strDelRoute5] nvarchar(100) NULL,
+    [strDelRoute6] nvarchar(100) NULL,
+    [strDelVehicle1] nvarchar(100) NULL,
+    [strDelVehicle2] nvarchar(100) NULL,
+    [strDelVehicle3] nvarchar(100) NULL,
+    [strDelVehicle4] nvarchar(100) NULL,
+    [strDelVehicle5] nvarchar(100) NULL,
+    [strDelVehicle6] nvarchar(100) NULL,
+    [strDelDriver1] nvarchar(100) NULL,
+    [strDelDriver2] nvarchar(100) NULL,
+    [strDelDriver3] nvarchar(100) NULL,
+    [strDelDriver4] nvarchar(100) NULL,
+    [strDelDriver5] nvarchar(100) NULL,
+    [strDelDriver6] nvarchar(100) NULL,
+    [bitGL1] bit NULL DEFAULT 0,
+    [bitGL2] bit NULL DEFAULT 0,
+    [bitGL3] bit NULL DEFAULT 0,
+    [bitGL4] bit NULL DEFAULT 0,
+    [bitGL5] bit NULL DEFAULT 0,
+    [bitGL6] bit NULL DEFAULT 0,
+    [bitPay1] bit NULL DEFAULT 0,
+    [bitPay2] bit NULL DEFAULT 0,
+    [bitPay3] bit NULL DEFAULT 0,
+    [bitPay4] bit NULL DEFAULT 0,
+    [bitPay5] bit NULL DEFAULT 0,
+    [bitPay6] bit NULL DEFAULT 0,
+    [bitRec1] bit NULL DEFAULT 0,
+    [bitRec2] bit NULL DEFAULT 0,
+    [bitRec3] bit NULL DEFAULT 0,
+    [bitRec4] bit NULL DEFAULT 0,
+    [bitRec5] bit NULL DEFAULT 0,
+    [bitRec6] bit NULL DEFAULT 0,
+    [bitInv1] bit NULL DEFAULT 0,
+    [bitInv2] bit NULL DEFAULT 0,
+    [bitInv3] bit NULL DEFAULT 0,
+    [bitInv4] bit NULL DEFAULT 0,
+    [bitInv5] bit NULL DEFAULT 0,
+    [bitInv6] bit NULL DEFAULT 0,
+    [bitPayDoc1] bit NULL DEFAULT 0,
+    [bitPayDoc2] bit NULL DEFAULT 0,
+    [bitPayDoc3] bit NULL DEFAULT 0,
+    [bitPayDoc4] bit NULL DEFAULT 0,
+    [bitPayDoc5] bit NULL DEFAULT 0,
+    [bitPayDoc6] bit NULL DEFAULT 0,
+    [bitPayDoc7] bit NULL DEFAULT 0,
+    [bitPayDoc8] bit NULL DEFAULT 0,
+    [bitPayDoc9] bit NULL DEFAULT 0,
+    [bitPayDoc10] bit NULL DEFAULT 0,
+    [bitPayDoc11] bit NULL DEFAULT 0,
+    [bitPayDoc12] bit NULL DEFAULT 0,
+    [bitRecDoc1] bit NULL DEFAULT 0,
+    [bitRecDoc2] bit NULL DEFAULT 0,
+    [bitRecDoc3] bit NULL DEFAULT 0,
+    [bitRecDoc4] bit NULL DEFAULT 0,
+    [bitRecDoc5] bit NULL DEFAULT 0,
+    [bitRecDoc6] bit NULL DEFAULT 0,
+    [bitRecDoc7] bit NULL DEFAULT 0,
+    [bitRecDoc8] bit NULL DEFAULT 0,
+    [bitRecDoc9] bit NULL DEFAULT 0,
+    [bitRecDoc10] bit NULL DEFAULT 0,
+    [bitRecDoc11] bit NULL DEFAULT 0,
+    [bitRecDoc12] bit NULL DEFAULT 0,
+    [bitPay7] bit NULL DEFAULT 0,
+    [bitPay8] bit NULL DEFAULT 0,
+    [bitPay9] bit NULL DEFAULT 0,
+    [bitPay10] bit NULL DEFAULT 0,
+    [bitPay11] bit NULL DEFAULT 0,
+    [bitPay12] bit NULL DEFAULT 0,
+    [bitRec7] bit NULL DEFAULT 0,
+    [bitRec8] bit NULL DEFAULT 0,
+    [bitRec9] bit NULL DEFAULT 0,
+    [bitRec10] bit NULL DEFAULT 0,
+    [bitRec11] bit NULL DEFAULT 0,
+    [bitRec12] bit NULL DEFAULT 0,
+    [bitPayLine1] bit NULL DEFAULT 0,
+    [bitPayLine2] bit NULL DEFAULT 0,
+    [bitPayLine3] bit NULL DEFAULT 0,
+    [bitPayLine4] bit NULL DEFAULT 0,
+    [bitPayLine5] bit NULL DEFAULT 0,
+    [bitPayLine6] bit NULL DEFAULT 0,
+    [bitPayLine7] bit NULL DEFAULT 0,
+    [bitPayLine8] bit NULL DEFAULT 0,
+    [bitPayLine9] bit NULL DEFAULT 0,
+    [bitPayLine10] bit NULL DEFAULT 0,
+    [bitPayLine11] bit NULL DEFAULT 0,
+    [bitPayLine12] bit NULL DEFAULT 0,
+    [bitRecLine1] bit NULL DEFAULT 0,
+    [bitRecLine2] bit NULL DEFAULT 0,
+    [bitRecLine3] bit NULL DEFAULT 0,
+    [bitRecLine4] bit NULL DEFAULT 0,
+    [bitRecLine5] bit NULL DEFAULT 0,
+    [bitRecLine6] bit NULL DEFAULT 0,
+    [bitRecLine7] bit NULL DEFAULT 0,
+    [bitRecLine8] bit NULL DEFAULT 0,
+    [bitRecLine9] bit NULL DEFAULT 0,
+    [bitRecLine10] bit NULL DEFAULT 0,
+    [bitRecLine11] bit NULL DEFAULT 0,
+    [bitRecLine12] bit NULL DEFAULT 0,
+    [bitProj1] bit NULL DEFAULT 0,
+    [bitProj2] bit NULL DEFAULT 0,
+    [bitProj3] bit NULL DEFAULT 0,
+    [bitProj4] bit NULL DEFAULT 0,
+    [bitProj5] bit NULL DEFAULT 0,
+    [bitProj6] bit NULL DEFAULT 0,
+    [bitProj7] bit NULL DEFAULT 0,
+    [bitProj8] bit NULL DEFAULT 0,
+    [bitProj9] bit NULL DEFAULT 0,
+    [bitProj10] bit NULL DEFAULT 0,
+    [bitProj11] bit NULL DEFAULT 0,
+    [bitProj12] bit NULL DEFAULT 0,
+    [bitRecDoc13] bit NULL DEFAULT 0,
+    [bitRecDoc14] bit NULL DEFAULT 0,
+    [bitDelRoute1] bit NULL DEFAULT 0,
+    [bitDelRoute2] bit NULL DEFAULT 0,
+    [bitDelRoute3] bit NULL DEFAULT 0,
+    [bitDelRoute4] bit NULL DEFAULT 0,
+    [bitDelRoute5] bit NULL DEFAULT 0,
+    [bitDelRoute6] bit NULL DEFAULT 0,
+    [bitDelVehicle1] bit NULL DEFAULT 0,
+    [bitDelVehicle2] bit NULL DEFAULT 0,
+    [bitDelVehicle3] bit NULL DEFAULT 0,
+    [bitDelVehicle4] bit NULL DEFAULT 0,
+    [bitDelVehicle5] bit NULL DEFAULT 0,
+    [bitDelVehicle6] bit NULL DEFAULT 0,
+    [bitDelDriver1] bit NULL DEFAULT 0,
+    [bitDelDriver2] bit NULL DEFAULT 0,
+    [bitDelDriver3] bit NULL DEFAULT 0,
+    [bitDelDriver4] bit NULL DEFAULT 0,
+    [bitDelDriver5] bit NULL DEFAULT 0,
+    [bitDelDriver6] bit NULL DEFAULT 0,
+    [strFA1] nvarchar(100) NULL,
+    [strFA2] nvarchar(100) NULL,
+    [strFA3] nvarchar(100) NULL,
+    [strFA4] nvarchar(100) NULL,
+    [strFA5] nvarchar(100) NULL,
+    [strFA6] nvarchar(100) NULL,
+    [strFA7] nvarchar(100) NULL,
+    [strFA8] nvarchar(100) NULL,
+    [strFA9] nvarchar(100) NULL,
+    [strFA10] nvarchar(100) NULL,
+    [strFA11] nvarchar(100) NULL,
+    [strFA12] nvarchar(100) NULL,
+    [bitFA1] bit NULL DEFAULT 0,
+    [bitFA2] bit NULL DEFAULT 0,
+    [bitFA3] bit NULL DEFAULT 0,
+    [bitFA4] bit NULL DEFAULT 0,
+    [bitFA5] bit NULL DEFAULT 0,
+    [bitFA6] bit NULL DEFAULT 0,
+    [bitFA7] bit NULL DEFAULT 0,
+    [bitFA8] bit NULL DEFAULT 0,
+    [bitFA9] bit NULL DEFAULT 0,
+    [bitFA10] bit NULL DEFAULT 0,
+    [bitFA11] bit NULL DEFAULT 0,
+    [bitFA12] bit NULL DEFAULT 0,
+    [strDelMethod1] nvarchar(100) NULL,
+    [strDelMethod2] nvarchar(100) NULL,
+    [strDelMethod3] nvarchar(100) NULL,
+    [strDelMethod4] nvarchar(100) NULL,
+    [strDelMethod5] nvarchar(100) NULL,
+    [strDelMethod6] nvarchar(100) NULL,
+    [bitDelMethod1] bit NULL DEFAULT 0,
+    [bitDelMethod2] bit NULL DEFAULT 0,
+    [bitDelMethod3] bit NULL DEFAULT 0,
+    [bitDelMethod4] bit NULL DEFAULT 0,
+    [bitDelMethod5] bit NULL DEFAULT 0,
+    [bitDelMethod6] bit NULL DEFAULT 0,
+    [strRec13] nvarchar(100) NULL,
+    [strRec14] nvarchar(100) NULL,
+    [strRec15] nvarchar(100) NULL,
+    [strRec16] nvarchar(100) NULL,
+    [bitRec13] bit NULL DEFAULT 0,
+    [bitRec14] bit NULL DEFAULT 0,
+    [bitRec15] bit NULL DEFAULT 0,
+    [bitRec16] bit NULL DEFAULT 0,
+    [strRec17] nvarchar(100) NULL,
+    [strRec18] nvarchar(100) NULL,
+    [bitRec17] bit NULL DEFAULT 0,
+    [bitRec18] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOptLineFieldLists] (
+    [intModule] int NULL,
+    [strField] nvarchar(100) NULL,
+    [strValue] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOptLineFields] (
+    [intModule] int NULL,
+    [strField] nvarchar(100) NULL,
+    [strCaption] nvarchar(100) NULL,
+    [bitMandatory] bit NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strValue] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDoc] (
+    [strCustName] nvarchar(255) NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strReference] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [strUserName] nvarchar(255) NULL,
+    [intDocType] tinyint NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsFromWorkshop] bit NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [decDeliveryCost] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCostF] decimal(19,4) NULL DEFAULT 0,
+    [strShipTo] nvarchar(100) NULL,
+    [strInvDepNumber] nvarchar(100) NULL,
+    [intTransType] int NULL,
+    [strJEDocID] nvarchar(100) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [dteDueDate] datetime NULL,
+    [lngCustTrID] bigint NULL,
+    [strSubFormated] nvarchar(100) NULL,
+    [strVATFormatted] nvarchar(100) NULL,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [strTotFormatted] nvarchar(100) NULL,
+    [strDeliveryCostFormatted] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [strSOReasonCode] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [dteField13] datetime NULL,
+    [dteField14] datetime NULL,
+    [bitBookmark] bit NULL DEFAULT 0,
+    [strCNReasonCode] nvarchar(100) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strDiscFormatted] nvarchar(100) NULL,
+    [strOrdFQDocID] nvarchar(100) NULL,
+    [bitIsRepair] bit NULL DEFAULT 0,
+    [decTotalWeight] decimal(19,4) NULL DEFAULT 0,
+    [decTotalVolWeight] decimal(19,4) NULL DEFAULT 0,
+    [bitShipmentsAuditTrail] bit NULL DEFAULT 0,
+    [intRevisionNumber] int NULL,
+    [bitIsLayby] bit NULL DEFAULT 0,
+    [strStoreNumber] nvarchar(100) NULL,
+    [strEDI] nvarchar(100) NULL,
+    [CustomerSignature] nvarchar(100) NULL,
+    [bitNewsSubscribed] bit NULL DEFAULT 0,
+    [strEmail] nvarchar(255) NULL,
+    [varDocumentSignature] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDA] (
+    [strCustName] nvarchar(255) NULL,
+    [dteJournalDate] datetime NULL,
+    [strOrdDADocID] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [strDelMethodCode] nvarchar(100) NULL,
+    [decDeliveryCost] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCostF] decimal(19,4) NULL DEFAULT 0,
+    [bitCleared] bit NULL DEFAULT 0,
+    [bitPrintAddInfo] bit NULL DEFAULT 0,
+    [bitShowPricesDAPrint] bit NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [strOrdDocID] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strSOReasonCode] nvarchar(100) NULL,
+    [lngInvTrackID] bigint NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDADT] (
+    [strOrdDADocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [decStockDAQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [bitDelCost] bit NULL DEFAULT 0,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [decQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [decStockQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [strPartDesc] nvarchar(255) NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDADTBOM] (
+    [strPartItemNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strOrdDocDAID] nvarchar(100) NULL,
+    [intMainLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDADTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strOrdDADocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDADTSerial] (
+    [intSerialLotType] int NULL,
+    [lngBinId] bigint NULL,
+    [strOrdDADocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDT] (
+    [strOrdDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decQtyRemaining] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decPriceEaExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL,
+    [decStockQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [strPartExtendedDesc] nvarchar(max) NULL,
+    [decBuyoutCost] decimal(19,4) NULL DEFAULT 0,
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [bitContainerItem] bit NULL DEFAULT 0,
+    [col55] nvarchar(255) NULL,
+    [col56] nvarchar(255) NULL,
+    [col57] nvarchar(255) NULL,
+    [col58] nvarchar(255) NULL,
+    [intBillingMethod] int NULL,
+    [bitDelCost] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDTBOM] (
+    [strPartItemNumber] nvarchar(100) NULL,
+    [decBOMQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [intMainLineNo] int NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocDTSerial] (
+    [intSerialLotType] int NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblOrderDocDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocP] (
+    [bitCleared] bit NULL DEFAULT 0,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [intDocType] tinyint NULL,
+    [strVendName] nvarchar(255) NULL,
+    [dteJournalDate] datetime NULL,
+    [strReference] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strBuyerName] nvarchar(255) NULL,
+    [strOrdFQDocID] nvarchar(100) NULL,
+    [dteRequired] datetime NULL,
+    [strSubFormated] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [strVATFormatted] nvarchar(100) NULL,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [strTotFormatted] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strTerm] nvarchar(100) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [strShipTo] nvarchar(100) NULL,
+    [bitSOCopyMulti] bit NULL DEFAULT 0,
+    [bitSOCopy] bit NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [strSalesDocNo] nvarchar(100) NULL,
+    [strStatusTypeCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocParcels] (
+    [strOrdDocID] nvarchar(100) NULL,
+    [strReceiverAddr1] nvarchar(255) NULL,
+    [strReceiverAddr2] nvarchar(255) NULL,
+    [strReceiverAddr3] nvarchar(255) NULL,
+    [strReceiverAddr4] nvarchar(255) NULL,
+    [strReceiverAddr5] nvarchar(255) NULL,
+    [strWaybillNo] nvarchar(100) NULL,
+    [decNoOfParcel] decimal(19,4) NULL DEFAULT 0,
+    [decMass] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocParcelsDimensions] (
+    [strOrdDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [decStockQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decBuyQty] decimal(19,4) NULL DEFAULT 0,
+    [decBuyQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strOrdSODocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [strPartDesc] nvarchar(255) NULL,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [strBuyUnit] nvarchar(100) NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPDTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPDTSerial] (
+    [strOrdPDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [intSerialLotType] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblOrderDocPDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPG] (
+    [strVendName] nvarchar(255) NULL,
+    [dteJournalDate] datetime NULL,
+    [strOrdPGDocID] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [bitCleared] bit NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [strType] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [strOrdFQDocID] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [bitPrintAddInfo] bit NULL DEFAULT 0,
+    [strDelNoteNo] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPGDT] (
+    [strLocation] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strOrdPGDocID] nvarchar(100) NULL,
+    [decBuyGRVQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decStockGRVQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decBuyQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decStockQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decBuyQty] decimal(19,4) NULL DEFAULT 0,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strOrdSODocID] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [intSODocItemLineNo] int NULL,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [strPartDesc] nvarchar(255) NULL,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [imgTaxObj] varbinary(max) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [strStockUnit] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPGDTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strOrdPGDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocPGDTSerial] (
+    [strOrdPGDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [intSerialLotType] int NULL,
+    [lngBinID] bigint NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblOrderDocPGDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocQ] (
+    [strOrdDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strReference] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitCleared] bit NULL DEFAULT 0,
+    [intDocType] tinyint NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [bitApproved] bit NULL DEFAULT 0,
+    [strApprovedBy] nvarchar(100) NULL,
+    [dteApprovedDate] datetime NULL,
+    [bitDeclined] bit NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strSOReasonCode] nvarchar(100) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocQDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaExcF] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [strUnit] nvarchar(100) NULL,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [intBillingMethod] int NULL,
+    [bitDelCost] bit NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocQDTPrj] (
+    [strOrdDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocRFQ] (
+    [dteJournalDate] datetime NULL,
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocRFQDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [bitApproved] bit NULL DEFAULT 0,
+    [strVendName] nvarchar(255) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decLinePriceEa] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotAmt] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [strPartExtendedDesc] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrderDocRFQVend] (
+    [strVendName] nvarchar(255) NULL,
+    [strVendDesc] nvarchar(255) NULL,
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrdersDoc_CNApprovals] (
+    [intGroupId] int NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [numCNApprovalStatus] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOrdersDocP_POApprovals] (
+    [strOrdPDocID] nvarchar(100) NULL,
+    [strSelectedApproverUserName] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [intGroupId] int NULL,
+    [numPOApprovalStatus] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblParcelType] (
+    [strParcelType] nvarchar(100) NULL,
+    [strParcelTypeDescription] nvarchar(255) NULL,
+    [decMass] decimal(19,4) NULL DEFAULT 0,
+    [decHeight] decimal(19,4) NULL DEFAULT 0,
+    [decLength] decimal(19,4) NULL DEFAULT 0,
+    [decWidth] decimal(19,4) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblPaymentPlan] (
+    [strInvDocId] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [decPenaltyInterestRate] decimal(19,4) NULL DEFAULT 0,
+    [col6] nvarchar(255) NULL,
+    [col7] nvarchar(255) NULL,
+    [col8] nvarchar(255) NULL,
+    [col9] nvarchar(255) NULL,
+    [decFcPrtn] decimal(19,4) NULL DEFAULT 0,
+    [decFcLastPrtn] decimal(19,4) NULL DEFAULT 0,
+    [col12] nvarchar(255) NULL,
+    [col13] nvarchar(255) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [col17] nvarchar(255) NULL,
+    [col18] nvarchar(255) NULL,
+    [col19] nvarchar(255) NULL,
+    [col20] nvarchar(255) NULL,
+    [col21] nvarchar(255) NULL,
+    [decFcPrtnF] decimal(19,4) NULL DEFAULT 0,
+    [decFcLastPrtnF] decimal(19,4) NULL DEFAULT 0,
+    [bitPmntContractAlive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblPaymentPlanDeposit] (
+    [strPaymentTypeName] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [strReference] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strInvDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPickTickets] (
+    [strPkTkDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [dtePicked] datetime NULL,
+    [bitPicked] bit NULL DEFAULT 0,
+    [strOrdDocID] nvarchar(100) NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [bitDA] bit NULL DEFAULT 0,
+    [strCustName] nvarchar(255) NULL,
+    [strReference] nvarchar(100) NULL,
+    [dteRequired] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [intDocType] tinyint NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [lngInvTrackID] bigint NULL,
+    [bitStockTransferred] bit NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strPTNote] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPickTicketsDT] (
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strPkTkDocID] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [strUnit] nvarchar(100) NULL,
+    [decQtyPicked] decimal(19,4) NULL DEFAULT 0,
+    [strBinLoc] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPickTicketsDTBOM] (
+    [strPartItemNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strPkTkDocId] nvarchar(100) NULL,
+    [intMainLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPickTicketsDTSerial] (
+    [intSerialLotType] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [lngBinID] bigint NULL,
+    [strPkTkDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    CONSTRAINT [PK_tblPickTicketsDTSerial] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblPOApprovalTracking] (
+    [strReqQuoteDocID] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL,
+    [decDocTotalIncl] decimal(19,4) NULL DEFAULT 0,
+    [strDocCreatorUserName] nvarchar(255) NULL,
+    [strApproverUsername] nvarchar(100) NULL,
+    [dteDocCreationDate] datetime NULL,
+    [dteDateofApproval] datetime NULL,
+    [strDeclineReasonCodeText] nvarchar(255) NULL,
+    [blnShowStatus] bit NULL DEFAULT 0,
+    [strNewPODocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPOApprovers] (
+    [strVendorName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDisp] (
+    [strMachine] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDr] (
+    [uidCenterID] uniqueidentifier NULL,
+    [strDrawerName] nvarchar(255) NULL,
+    [intDept] int NULL,
+    [intAccReceipt] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDrsCLSP] (
+    [decVariance] decimal(19,4) NULL DEFAULT 0,
+    [uidSessionID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDrsDT] (
+    [strInvDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPQApprovalsGroup] (
+    [bitInactive] bit NULL DEFAULT 0,
+    [intApproverType] int NULL,
+    [strGroupName] nvarchar(255) NULL,
+    [intNotificationOrder] int NULL,
+    [docLimitIncFrom] nvarchar(100) NULL,
+    [docLimitIncTo] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPQApprovalsUserTracking] (
+    [intApprovalStatus] int NULL,
+    [strOrdPDocID] nvarchar(100) NULL,
+    [intGroupId] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [rowUpdated] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPriceData] (
+    [strPricelist] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitPriceIncl] bit NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPricelists] (
+    [strPricelist] nvarchar(100) NULL,
+    [intPricelistType] int NULL,
+    [decPercentage] decimal(19,4) NULL DEFAULT 0,
+    [intRoundPrices] int NULL,
+    [bitUpdateSellingPrice] bit NULL DEFAULT 0,
+    [bitOnlySellingPriceIncrease] bit NULL DEFAULT 0,
+    [bitShowZeroSellingPrice] bit NULL DEFAULT 0,
+    [uidPriceBasedID] uniqueidentifier NULL,
+    [uidLinkPricelistId] uniqueidentifier NULL,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPricelistsCat] (
+    [uidPriceBasedID] uniqueidentifier NULL,
+    [strPricelist] nvarchar(100) NULL,
+    [strCategory] nvarchar(100) NULL,
+    [decMarkup] decimal(19,4) NULL DEFAULT 0,
+    [col5] nvarchar(255) NULL,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPricelistsCatBuyout] (
+    [uidPriceBasedID] uniqueidentifier NULL,
+    [strPricelist] nvarchar(100) NULL,
+    [strCategory] nvarchar(100) NULL,
+    [decBuyoutMarkup] decimal(19,4) NULL DEFAULT 0,
+    [col5] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPricelistsItems] (
+    [decMarkupPrice] decimal(19,4) NULL DEFAULT 0,
+    [intPricelistMasterId] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strPriceLevel] nvarchar(100) NULL,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPricelistsItemsMaster] (
+    [intPricelistMasterId] int NULL,
+    [uidPriceBasedID] uniqueidentifier NULL,
+    [strPricelist] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [decMarkupPrice] decimal(19,4) NULL DEFAULT 0,
+    [strPriceLevel] nvarchar(100) NULL,
+    [strPriceLevelType] nvarchar(100) NULL,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPricelistsLinkCategory] (
+    [decMarkupPrice] decimal(19,4) NULL DEFAULT 0,
+    [intPricelistMasterId] int NULL,
+    [strCategory] nvarchar(100) NULL,
+    [strPriceLevel] nvarchar(100) NULL,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProductionSchedule] (
+    [strProdNumber] nvarchar(100) NULL,
+    [strInvWODocID] nvarchar(100) NULL,
+    [strInvWCCode] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [decReqQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL,
+    [dteStartDate] datetime NULL,
+    [dteDueDate] datetime NULL,
+    [blnDisassemble] bit NULL DEFAULT 0,
+    [blnCompleted] bit NULL DEFAULT 0,
+    [decManQty] decimal(19,4) NULL DEFAULT 0,
+    [strAsmDocID] nvarchar(100) NULL,
+    [dteCompletedDate] datetime NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [dteStart] datetime NULL,
+    [dteEnd] datetime NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProductionScheduleDT] (
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [decReqQty] decimal(19,4) NULL DEFAULT 0,
+    [strProdNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [bitExploded] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblProductionScheduleDT] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectF] (
+    [strProjNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjects] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strProjName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [intProjType] int NULL,
+    [intStatus] int NULL,
+    [dteSubmitted] datetime NULL,
+    [dteAccepted] datetime NULL,
+    [dteBegins] datetime NULL,
+    [dteEstComplete] datetime NULL,
+    [dteActComplete] datetime NULL,
+    [decDeposit] decimal(19,4) NULL DEFAULT 0,
+    [dteDepRec] datetime NULL,
+    [bitRetainAmt] bit NULL DEFAULT 0,
+    [decRetainAmt] decimal(19,4) NULL DEFAULT 0,
+    [bitRetainPct] bit NULL DEFAULT 0,
+    [decRetainPct] decimal(19,4) NULL DEFAULT 0,
+    [dteRetainEstRcpt] datetime NULL,
+    [dteRetainActRcpt] datetime NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [dteField11] datetime NULL,
+    [dteField12] datetime NULL,
+    [strNotes] nvarchar(max) NULL,
+    [col33] nvarchar(255) NULL,
+    [strSalesName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsBudgets] (
+    [strPartNumber] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decCost] decimal(19,4) NULL DEFAULT 0,
+    [decRevenue] decimal(19,4) NULL DEFAULT 0,
+    [strStage] nvarchar(100) NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblProjectsBudgets] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsCheckList] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strField] nvarchar(100) NULL,
+    [strValue] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsContact] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strName] nvarchar(255) NULL,
+    [strContact] nvarchar(100) NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(100) NULL,
+    [strPhone] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsGuarantees] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strGuarantorName] nvarchar(255) NULL,
+    [strContactNumber] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [decValue] decimal(19,4) NULL DEFAULT 0,
+    [dteExpiryDate] datetime NULL,
+    [strNote] nvarchar(max) NULL,
+    CONSTRAINT [PK_tblProjectsGuarantees] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsInsurance] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [decInsuredValue] decimal(19,4) NULL DEFAULT 0,
+    [strPolicyNumber] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [dteExpiryDate] datetime NULL,
+    [strNote] nvarchar(max) NULL,
+    CONSTRAINT [PK_tblProjectsInsurance] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsLog] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strEntryTitle] nvarchar(100) NULL,
+    [strEnteredBy] nvarchar(100) NULL,
+    [dteEntryDate] datetime NULL,
+    [strDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsOther] (
+    [strType] nvarchar(100) NULL,
+    [lngRow] bigint NULL,
+    [strFieldName] nvarchar(255) NULL,
+    [strFieldType] nvarchar(100) NULL,
+    [strFieldValue] nvarchar(100) NULL,
+    [strProjNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsParentStages] (
+    [strParentStage] nvarchar(100) NULL,
+    [strProjNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsPay] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strDueOn] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decPercent] decimal(19,4) NULL DEFAULT 0,
+    [dteEstimated] datetime NULL,
+    [dteActual] datetime NULL,
+    [txtCompletion] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsProblems] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strProblem] nvarchar(100) NULL,
+    [strReportedBy] nvarchar(100) NULL,
+    [dteReportedOn] datetime NULL,
+    [dteResolved] datetime NULL,
+    [strProblemDesc] nvarchar(255) NULL,
+    [strResolution] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsResources] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strAssetCode] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [dteAssignedDate] datetime NULL,
+    [dteLeftDate] datetime NULL,
+    CONSTRAINT [PK_tblProjectsResources] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsStageBudgeting] (
+    [intMonth] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [intPercentage] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProjectsStages] (
+    [strStage] nvarchar(100) NULL,
+    [strParentStage] nvarchar(100) NULL,
+    [dteDueDate] datetime NULL,
+    [dteExpectedCloseDate] datetime NULL,
+    [dteActualCloseDate] datetime NULL,
+    [intPercentComplete] int NULL,
+    [strProjNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblProvince] (
+    [strProvince] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPurchRE] (
+    [intPaidBy] int NULL,
+    [strREName] nvarchar(255) NULL,
+    [dteLastProcDate] datetime NULL,
+    [strVendName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblReOrderDoc] (
+    [dteJournalDate] datetime NULL,
+    [strReference] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [strOrdDocId] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteRequired] datetime NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [strAddInfo] nvarchar(max) NULL,
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strSubFormated] nvarchar(100) NULL,
+    [strVATFormatted] nvarchar(100) NULL,
+    [strTotFormatted] nvarchar(100) NULL,
+    [decTotalCost] decimal(19,4) NULL DEFAULT 0,
+    [decTotalMarkup] decimal(19,4) NULL DEFAULT 0,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strDiscFormatted] nvarchar(100) NULL,
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [bitFromProcessJob] bit NULL DEFAULT 0,
+    [strProcessJobDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblReOrderDocDT] (
+    [strOrdDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [decPrice] decimal(19,4) NULL DEFAULT 0,
+    [strVendorName] nvarchar(255) NULL,
+    [strProcessJobDocID] nvarchar(100) NULL,
+    [intPJDocItemLineNo] int NULL,
+    [decPurchaseQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [decToOrderStockUnit] decimal(19,4) NULL DEFAULT 0,
+    [decDiscountPer] decimal(19,4) NULL DEFAULT 0,
+    [strLineTaxCode] nvarchar(100) NULL,
+    [decLineTaxAmount] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotalCost] decimal(19,4) NULL DEFAULT 0,
+    [decBuyToStock] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblRepackReasons] (
+    [strRepackagingReasonCode] nvarchar(100) NULL,
+    [strRepackagingReasonDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblRequisitionReasons] (
+    [strIRReasonDesc] nvarchar(255) NULL,
+    [strIRReasonCode] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesOrderEDICustomers] (
+    [strCustName] nvarchar(255) NULL,
+    [strGLN] nvarchar(100) NULL,
+    [strEDI] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesOrderEDIF] (
+    [strEDI] nvarchar(100) NULL,
+    [intStatus] int NULL,
+    [strFileName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesOrderEDIOrders] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strCustomerGLN] nvarchar(100) NULL,
+    [strStoreGLN] nvarchar(100) NULL,
+    [blnUTrans] bit NULL DEFAULT 0,
+    [strOrdDocID] nvarchar(100) NULL,
+    [strEDI] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblSalesOrderEDIOrders] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesOrderEDIs] (
+    [strEDI] nvarchar(100) NULL,
+    [strEDIDescription] nvarchar(255) NULL,
+    [strEDISwitch] nvarchar(100) NULL,
+    [strFTPAddress] nvarchar(255) NULL,
+    [strFTPUser] nvarchar(100) NULL,
+    [strFTPPassword] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strGLN] nvarchar(100) NULL,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesOrderReasons] (
+    [strSOReasonCode] nvarchar(100) NULL,
+    [strSOReasonDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesPersons] (
+    [strSalesName] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitIsWorkshopTechnician] bit NULL DEFAULT 0,
+    [decYTDSales] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesPersonsT] (
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesRE] (
+    [strREName] nvarchar(255) NULL,
+    [dteLastProcDate] datetime NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [intPaidBy] int NULL,
+    [intAccount] nvarchar(100) NULL,
+    [strSalesName] nvarchar(255) NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [strPaidBy] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesREDT] (
+    [strREName] nvarchar(255) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strLocation] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [imgTaxObj] varbinary(max) NULL,
+    [intType] tinyint NULL,
+    [bitAllowPrcChg] bit NULL DEFAULT 0,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL,
+    [decSellFromStock] decimal(19,4) NULL DEFAULT 0,
+    [strSalesName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblSerialNumberTracking] (
+    [strPartNumber] nvarchar(100) NULL,
+    [intStatus] int NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [strLocation] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [strUserName] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL,
+    [strDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [bitExpiryDate] bit NULL DEFAULT 0,
+    [dteExpiryDate] nvarchar(100) NULL,
+    [lngBinID] bigint NULL,
+    [dteRowUpdated] datetime NULL,
+    [strLocName] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblSerialNumberTracking] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblServiceTypes] (
+    [strServiceTypeCode] nvarchar(100) NULL,
+    [strServiceTypeDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblShipments] (
+    [strShpDocID] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [dteRequired] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strReference] nvarchar(100) NULL,
+    [bitHistoryTrans] bit NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [strTrackingNo] nvarchar(100) NULL,
+    [strWayBillNo] nvarchar(100) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [decTotalValue] decimal(19,4) NULL DEFAULT 0,
+    [decVolW] decimal(19,4) NULL DEFAULT 0,
+    [decVolH] decimal(19,4) NULL DEFAULT 0,
+    [decVolD] decimal(19,4) NULL DEFAULT 0,
+    [decCuVol] decimal(19,4) NULL DEFAULT 0,
+    [decWeight] decimal(19,4) NULL DEFAULT 0,
+    [strType] nvarchar(100) NULL,
+    [bitCustMultiple] bit NULL DEFAULT 0,
+    [strDelRouteCode] nvarchar(100) NULL,
+    [strDelVehicleCode] nvarchar(100) NULL,
+    [strDelDriverCode] nvarchar(100) NULL,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [decFactor] decimal(19,4) NULL DEFAULT 0,
+    [strUnitOfMeasure] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblShipmentsDT] (
+    [strShpDocID] nvarchar(100) NULL,
+    [strInvDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strPartDesc] nvarchar(255) NULL,
+    [decInvQty] decimal(19,4) NULL DEFAULT 0,
+    [decInvRemQty] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [decShpQty] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [decTotalValueExc] decimal(19,4) NULL DEFAULT 0,
+    [decTotalValueInc] decimal(19,4) NULL DEFAULT 0,
+    [strReference] nvarchar(100) NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [dteField13] datetime NULL,
+    [dteField14] datetime NULL,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(100) NULL,
+    [strShipTo] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [intSeqNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblStatusTypes] (
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [strStatusTypeDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTax] (
+    [dteJournalDate] datetime NULL,
+    [lngJournalID] bigint NULL,
+    [strInvOrPayID] nvarchar(100) NULL,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [strDocNumber] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [intModule] int NULL,
+    [intType] tinyint NULL,
+    [strVendCustName] nvarchar(255) NULL,
+    [lngTaxID] bigint NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblTaxAllocations] (
+    [lngTaxID] bigint NULL,
+    [decAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
+    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
+    [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblTaxDef] (
+    [strTaxName] nvarchar(255) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [intPurchAcct] int NULL,
+    [intSalesAcct] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTaxDT] (
+    [strTaxName] nvarchar(255) NULL,
+    [intStatus] int NULL,
+    [bitRefundable] bit NULL DEFAULT 0,
+    [intType] tinyint NULL,
+    [decAmtSubTax] decimal(19,4) NULL DEFAULT 0,
+    [decTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decTotOthTax] decimal(19,4) NULL DEFAULT 0,
+    [lngTaxID] bigint NULL,
+    [intLine] int NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTempManBOM] (
+    [intType] tinyint NULL,
+    [strCompNumber] nvarchar(100) NULL,
+    [strCompDesc] nvarchar(255) NULL,
+    [strWCCode] nvarchar(100) NULL,
+    [strWareHouse] nvarchar(100) NULL,
+    [decEconQty] decimal(19,4) NULL DEFAULT 0,
+    [decEconAmount] decimal(19,4) NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblTenderTypes] (
+    [strName] nvarchar(255) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [bitInActive] bit NULL DEFAULT 0,
+    [bitAccount] bit NULL DEFAULT 0,
+    [intDisplayOrder] int NULL,
+    [bitCashGuardIntegration] bit NULL DEFAULT 0,
+    [bitSalesInvoice] bit NULL DEFAULT 0,
+    [bitCashbookIntegration] bit NULL DEFAULT 0,
+    [strIPAddress] nvarchar(255) NULL,
+    [intPortNum] int NULL,
+    [bitFEFTPrintMerchantCopy] bit NULL DEFAULT 0,
+    [strPEDId] nvarchar(100) NULL,
+    [bitEFTIntegration] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblTerms] (
+    [strTerm] nvarchar(100) NULL,
+    [intAllowedIn] int NULL,
+    [intNetDue] int NULL,
+    [intNetCalcBy] int NULL,
+    [decSettleDisc] decimal(19,4) NULL DEFAULT 0,
+    [intSettleDays] int NULL,
+    [intSettleCalcBy] int NULL,
+    [intStatCalculated] int NULL,
+    [bitCOD] bit NULL DEFAULT 0,
+    [bitDefCustomers] bit NULL DEFAULT 0,
+    [bitDefVendors] bit NULL DEFAULT 0,
+    [intTermType] int NULL,
+    [intCalCalcBy] int NULL,
+    [intISMonths] int NULL,
+    [bitIsHP] bit NULL DEFAULT 0,
+    [col16] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblToDo] (
+    [strTitle] nvarchar(100) NULL,
+    [dteDateDue] datetime NULL,
+    [strAssUser] nvarchar(100) NULL,
+    [intStatus] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTradeDiscMatrix] (
+    [strMatrixTypeCopy] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL,
+    [col4] nvarchar(255) NULL,
+    [col5] nvarchar(255) NULL,
+    [strMatrixType] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitApplyDisc] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblTradeDiscMatrixTypes] (
+    [dteStartDate] datetime NULL,
+    [dteFinishDate] datetime NULL,
+    [strMatrixType] nvarchar(100) NULL,
+    [uidMatrixID] uniqueidentifier NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblTradeDiscMatrixTypesDT] (
+    [decValueFROM] decimal(19,4) NULL DEFAULT 0,
+    [decValueTo] decimal(19,4) NULL DEFAULT 0,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [uidMatrixID] uniqueidentifier NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [intLineNo] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblTradeDiscTracking] (
+    [lngTrackID] bigint NULL,
+    [strMatrixType] nvarchar(100) NULL,
+    [dteUpdatedDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [decDiscValueFrom] decimal(19,4) NULL DEFAULT 0,
+    [decDiscValueTo] decimal(19,4) NULL DEFAULT 0,
+    [decValueFrom] decimal(19,4) NULL DEFAULT 0,
+    [decValueTo] decimal(19,4) NULL DEFAULT 0,
+    [uidMatrixID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUsersCubeViews] (
+    [strUserName] nvarchar(255) NULL,
+    [strCubeName] nvarchar(255) NULL,
+    [strViewName] nvarchar(255) NULL,
+    [blnIsActive] bit NULL DEFAULT 0,
+    [strViewDefinition] nvarchar(100) NULL,
+    [blnIsAvailable] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityAccounts] (
+    [intGLNumber] nvarchar(50) NULL,
+    [intPPGLNumber] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityAccountSets] (
+    [strAcctSet] nvarchar(100) NULL,
+    [blnService] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityAccountSetsUnassigned] (
+    [strAcctSet] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityCustomers] (
+    [strCustName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCustomerMaster] (
+    [bitEvo] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervSupplierMaster] (
+    [bitEvo] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilitySalesPersons] (
+    [strCode] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilitySetupConnection] (
+    [strUser] nvarchar(100) NULL,
+    [strName] nvarchar(255) NULL,
+    [strType] nvarchar(100) NULL,
+    [strPassword] nvarchar(100) NULL,
+    [strCompany] nvarchar(100) NULL,
+    [strServerName] nvarchar(255) NULL,
+    [bitEvo] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityTaxDef] (
+    [strTaxName] nvarchar(255) NULL,
+    [col2] nvarchar(255) NULL,
+    [col3] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityTerms] (
+    [strPPTerm] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityVendors] (
+    [strVendName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblValueBased] (
+    [strValueBased] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitApplyItem] bit NULL DEFAULT 0,
+    [bitApplyTax] bit NULL DEFAULT 0,
+    [col6] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblValueBasedPricing] (
+    [uidValueBasedID] uniqueidentifier NULL,
+    [strValueBased] nvarchar(100) NULL,
+    [dteStartDate] datetime NULL,
+    [dteFinishDate] datetime NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblValueBasedPricingDT] (
+    [uidValueBasedID] uniqueidentifier NULL,
+    [intType] tinyint NULL,
+    [intLineNo] int NULL,
+    [strCategory] nvarchar(100) NULL,
+    [decValueFrom] decimal(19,4) NULL DEFAULT 0,
+    [decValueTo] decimal(19,4) NULL DEFAULT 0,
+    [decSpecialValue] decimal(19,4) NULL DEFAULT 0,
+    [strPartNumber] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblValueBasedTracking] (
+    [strValueBased] nvarchar(100) NULL,
+    [dteUpdatedDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [intType] tinyint NULL,
+    [strCategoryFrom] nvarchar(100) NULL,
+    [strCategoryTo] nvarchar(100) NULL,
+    [decSpecialValueFrom] decimal(19,4) NULL DEFAULT 0,
+    [decSpecialValueTo] decimal(19,4) NULL DEFAULT 0,
+    [decValueFrom] decimal(19,4) NULL DEFAULT 0,
+    [decValueTo] decimal(19,4) NULL DEFAULT 0,
+    [uidValueBasedID] uniqueidentifier NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendECom] (
+    [strVendName] nvarchar(255) NULL,
+    [intErpSystem] int NULL,
+    [strURL] nvarchar(100) NULL,
+    [strERPAccountNo] nvarchar(100) NULL,
+    [strERPPassword] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strCustPassword] nvarchar(100) NULL,
+    [bitSyncInventory] bit NULL DEFAULT 0,
+    [bitSyncInvBOM] bit NULL DEFAULT 0,
+    [bitSyncInvPrice] bit NULL DEFAULT 0,
+    [bitSyncCustomers] bit NULL DEFAULT 0,
+    [bitSyncPO] bit NULL DEFAULT 0,
+    [bitSyncAR] bit NULL DEFAULT 0,
+    [bitEnablePOeSubmit] bit NULL DEFAULT 0,
+    [bitEnableDSeSubmit] bit NULL DEFAULT 0,
+    [bitEnableGRVeSubmit] bit NULL DEFAULT 0,
+    [bitEnablePReSubmit] bit NULL DEFAULT 0,
+    [strCompanyName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorCat] (
+    [strVendCategory] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorCatSec] (
+    [strVendCategory] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorEx] (
+    [strVendName] nvarchar(255) NULL,
+    [strTaxName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorExWT] (
+    [strVendName] nvarchar(255) NULL,
+    [strTaxName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorF] (
+    [strVendName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendPay] (
+    [bitFromInvPaymt] bit NULL DEFAULT 0,
+    [lngVendPayID] bigint NULL,
+    [lngJourID] bigint NULL,
+    [strSource] nvarchar(100) NULL,
+    [strComment] nvarchar(max) NULL,
+    [dteJournalDate] datetime NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strBankCurrency] nvarchar(100) NULL,
+    [intPayBy] int NULL,
+    [strVendName] nvarchar(255) NULL,
+    [intBankAcct] int NULL,
+    [strPaidBy] nvarchar(100) NULL,
+    [decDeposit] decimal(19,4) NULL DEFAULT 0,
+    [decDepositF] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [blnForeignBank] bit NULL DEFAULT 0,
+    [decBankExchange] decimal(19,4) NULL DEFAULT 0,
+    [decBankAmount] decimal(19,4) NULL DEFAULT 0,
+    [decBankAmountF] decimal(19,4) NULL DEFAULT 0,
+    [strReference] nvarchar(100) NULL,
+    [strWHTaxCode] nvarchar(100) NULL,
+    [decWHPerc] decimal(19,4) NULL DEFAULT 0,
+    [decWHAmt] decimal(19,4) NULL DEFAULT 0,
+    [decWHAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitReversed] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblVendPayApproval] (
+    [dteJournalDate] datetime NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [lngVendPayApprovalID] bigint NULL,
+    [strVendName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendPayApprovalDT] (
+    [strInvPDocID] nvarchar(100) NULL,
+    [decOrgAmount] decimal(19,4) NULL DEFAULT 0,
+    [decDiscount] decimal(19,4) NULL DEFAULT 0,
+    [decDiscountF] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [lngVendPayApprovalID] bigint NULL,
+    [bitPaid] bit NULL DEFAULT 0,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [lngVendPayApprovalLineID] bigint NULL,
+    CONSTRAINT [PK_tblVendPayApprovalDT] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendTrans] (
+    [lngVendTrID] bigint NULL,
+    [strVendName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strInvPDocID] nvarchar(100) NULL,
+    [strInvDepNumber] nvarchar(100) NULL,
+    [strPoNumber] nvarchar(100) NULL,
+    [intTransType] int NULL,
+    [decInvAmount] decimal(19,4) NULL DEFAULT 0,
+    [decInvAmountF] decimal(19,4) NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitDocReRated] bit NULL DEFAULT 0,
+    [dteReRated] datetime NULL,
+    [decReRateCumltveValue] decimal(19,4) NULL DEFAULT 0,
+    [bitSettled] bit NULL DEFAULT 0,
+    [decDiscAvail] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAvailF] decimal(19,4) NULL DEFAULT 0,
+    [dteDiscExpires] datetime NULL,
+    [dteDueDate] datetime NULL,
+    [strJEDocID] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblVendTransDT] (
+    [lngVendPayID] bigint NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngVendTrID] bigint NULL,
+    [bitReversed] bit NULL DEFAULT 0,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [intTransType] int NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decAmtOwingAtTime] decimal(19,4) NULL DEFAULT 0,
+    [decAmtOwingAtTimeF] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblVendTransDT] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblVoucherCodes] (
+    [decRetailValue] decimal(19,4) NULL DEFAULT 0,
+    [strVendorName] nvarchar(255) NULL,
+    [strWindow] nvarchar(100) NULL,
+    [strValue] nvarchar(100) NULL,
+    [strVoucherCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWSOrderDocDTPrj] (
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [strOrdDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL
 )
 GO
 
@@ -4003,14 +9841,13 @@ END
 GO
 
 -- ===========================================================================================
--- 010 Palladium.DAL: fixed assets and accounts
+-- 010 Palladium.DAL: fixed assets, accounts, bins, customers, users, report set-up
 -- ===========================================================================================
 
 CREATE PROCEDURE [dbo].[prDepreciationMethods_Delete]
     @strCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblDepreciationMethodYears] WHERE [strCode] = @strCode;
     DELETE FROM [dbo].[tblDepreciationMethods] WHERE [strCode] = @strCode;
 END
@@ -4026,7 +9863,6 @@ CREATE PROCEDURE [dbo].[prDepreciationMethods_Save]
     @bitInactive bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblDepreciationMethods] WHERE [strCode] = @strCode)
         UPDATE [dbo].[tblDepreciationMethods] SET
             [strDescription] = ISNULL(@strDescription, [strDescription]),
@@ -4108,7 +9944,6 @@ CREATE PROCEDURE [dbo].[prDepreciationMethodYears_Save]
     @decPercentage decimal(19,4) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblDepreciationMethodYears] WHERE [strCode] = @strCode AND [intYearNumber] = @intYearNumber)
         UPDATE [dbo].[tblDepreciationMethodYears] SET
             [decPercentage] = ISNULL(@decPercentage, [decPercentage])
@@ -4140,7 +9975,6 @@ CREATE PROCEDURE [dbo].[prDepreciationMethodYears_Delete]
     @intYearNumber int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblDepreciationMethodYears] WHERE [strCode] = @strCode AND [intYearNumber] = @intYearNumber;
 END
 GO
@@ -4149,7 +9983,6 @@ CREATE PROCEDURE [dbo].[prDisposalMethods_Delete]
     @strCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblDisposalMethods] WHERE [strCode] = @strCode;
 END
 GO
@@ -4161,7 +9994,6 @@ CREATE PROCEDURE [dbo].[prDisposalMethods_Save]
     @bitInactive bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblDisposalMethods] WHERE [strCode] = @strCode)
         UPDATE [dbo].[tblDisposalMethods] SET
             [lngID] = ISNULL(@lngID, [lngID]),
@@ -4232,7 +10064,6 @@ CREATE PROCEDURE [dbo].[prCostTypes_Delete]
     @strCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblCostTypes] WHERE [strCode] = @strCode;
 END
 GO
@@ -4245,7 +10076,6 @@ CREATE PROCEDURE [dbo].[prCostTypes_Save]
     @bitInactive bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblCostTypes] WHERE [strCode] = @strCode)
         UPDATE [dbo].[tblCostTypes] SET
             [lngID] = ISNULL(@lngID, [lngID]),
@@ -4343,7 +10173,6 @@ CREATE PROCEDURE [dbo].[prAssetTypes_Delete]
     @strCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetTypes] WHERE [strCode] = @strCode;
 END
 GO
@@ -4374,7 +10203,6 @@ CREATE PROCEDURE [dbo].[prAssetTypes_Save]
     @strProfitLossOnSaleAccNo nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAssetTypes] WHERE [strCode] = @strCode)
         UPDATE [dbo].[tblAssetTypes] SET
             [strDescription] = ISNULL(@strDescription, [strDescription]),
@@ -4488,7 +10316,6 @@ CREATE PROCEDURE [dbo].[prAssets_Delete]
     @strAssetCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssets] WHERE [strAssetCode] = @strAssetCode;
 END
 GO
@@ -4556,7 +10383,6 @@ CREATE PROCEDURE [dbo].[prAssets_Save]
     @isFromPI bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAssets] WHERE [strAssetCode] = @strAssetCode)
         UPDATE [dbo].[tblAssets] SET
             [strAssetDesc] = ISNULL(@strAssetDesc, [strAssetDesc]),
@@ -4768,7 +10594,6 @@ CREATE PROCEDURE [dbo].[prAssetF_Delete]
     @strFileName nvarchar(255) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetF] WHERE [strAssetCode] = @strAssetCode AND [strFileName] = @strFileName;
 END
 GO
@@ -4784,7 +10609,6 @@ CREATE PROCEDURE [dbo].[prAssetF_Save]
     @imgFile varbinary(max) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAssetF] WHERE [strAssetCode] = @strAssetCode AND [strFileName] = @strFileName)
         UPDATE [dbo].[tblAssetF] SET
             [dteModified] = ISNULL(@dteModified, [dteModified]),
@@ -4844,7 +10668,6 @@ CREATE PROCEDURE [dbo].[prAssetImg_Save]
     @bitDefaultImage bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @Image_ID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetImg] WHERE [Image_ID] = @Image_ID)
     BEGIN
         UPDATE [dbo].[tblAssetImg] SET
@@ -4883,7 +10706,6 @@ CREATE PROCEDURE [dbo].[prAssetLocationBuilding_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetLocationBuilding] WHERE [lngID] = @lngID;
 END
 GO
@@ -4895,7 +10717,6 @@ CREATE PROCEDURE [dbo].[prAssetLocationBuilding_Save]
     @strRoom nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetLocationBuilding] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblAssetLocationBuilding] SET
@@ -4968,7 +10789,6 @@ CREATE PROCEDURE [dbo].[prAssetLocation_Save]
     @lngBuildingID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetLocation] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblAssetLocation] SET
@@ -5030,7 +10850,6 @@ CREATE PROCEDURE [dbo].[prAssetLocation_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetLocation] WHERE [lngID] = @lngID;
 END
 GO
@@ -5039,7 +10858,6 @@ CREATE PROCEDURE [dbo].[prAssetRepairs_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetRepairs] WHERE [lngID] = @lngID;
 END
 GO
@@ -5059,7 +10877,6 @@ CREATE PROCEDURE [dbo].[prAssetRepairs_Save]
     @intAssetCostType int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetRepairs] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblAssetRepairs] SET
@@ -5118,7 +10935,6 @@ CREATE PROCEDURE [dbo].[prAssetUsage_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetUsage] WHERE [lngID] = @lngID;
 END
 GO
@@ -5134,7 +10950,6 @@ CREATE PROCEDURE [dbo].[prAssetUsage_Save]
     @decTotal decimal(19,4) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblAssetUsage] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblAssetUsage] SET
@@ -5188,7 +11003,6 @@ CREATE PROCEDURE [dbo].[prAssetsSub_Delete]
     @strSubAssetCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAssetsSub] WHERE [strAssetCode] = @strAssetCode AND [strSubAssetCode] = @strSubAssetCode;
 END
 GO
@@ -5198,7 +11012,6 @@ CREATE PROCEDURE [dbo].[prAssetsSub_Save]
     @strSubAssetCode nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAssetsSub] WHERE [strAssetCode] = @strAssetCode AND [strSubAssetCode] = @strSubAssetCode)
         UPDATE [dbo].[tblAssetsSub] SET
             [strAssetCode] = [strAssetCode], [strSubAssetCode] = [strSubAssetCode]
@@ -5227,7 +11040,6 @@ CREATE PROCEDURE [dbo].[prDepreciationHistory_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblDepreciationHistory] WHERE [lngID] = @lngID;
 END
 GO
@@ -5243,7 +11055,6 @@ CREATE PROCEDURE [dbo].[prDepreciationHistory_Save]
     @decOtherValue5 decimal(19,4) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblDepreciationHistory] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblDepreciationHistory] SET
@@ -5466,7 +11277,6 @@ CREATE PROCEDURE [dbo].[prAccounts_Save]
     @bitLinkManStandardCost bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @intGLNumber)
         UPDATE [dbo].[tblAccounts] SET
             [strDesc] = ISNULL(@strDesc, [strDesc]),
@@ -5578,7 +11388,6 @@ CREATE PROCEDURE [dbo].[prAccountsLegend_Save]
     @intGLNumberTo int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAccountsLegend] WHERE [intAccType] = @intAccType)
         UPDATE [dbo].[tblAccountsLegend] SET
             [intGLNumberFrom] = ISNULL(@intGLNumberFrom, [intGLNumberFrom]),
@@ -5594,7 +11403,6 @@ CREATE PROCEDURE [dbo].[prAccountsLegend_Delete]
     @intAccType int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAccountsLegend] WHERE [intAccType] = @intAccType;
 END
 GO
@@ -5604,7 +11412,6 @@ CREATE PROCEDURE [dbo].[prAccountsSec_Save]
     @strUserName nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAccountsSec] WHERE [intGLNumber] = @intGLNumber AND [strUserName] = @strUserName)
         UPDATE [dbo].[tblAccountsSec] SET
             [intGLNumber] = [intGLNumber], [strUserName] = [strUserName]
@@ -5619,7 +11426,6 @@ CREATE PROCEDURE [dbo].[prAccountsSec_Delete]
     @intGLNumber nvarchar(50) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblAccountsSec] WHERE [intGLNumber] = @intGLNumber;
 END
 GO
@@ -5641,7 +11447,6 @@ CREATE PROCEDURE [dbo].[prAccountsDept_Save]
     @decLYEndBalanceF decimal(19,4) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAccountsDept] WHERE [intGLNumber] = @intGLNumber AND [intDept] = @intDept)
         UPDATE [dbo].[tblAccountsDept] SET
             [strAcctDept] = ISNULL(@strAcctDept, [strAcctDept]),
@@ -5713,7 +11518,6 @@ CREATE PROCEDURE [dbo].[prCustPostDatedCheque_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblCustPostDatedCheque] WHERE [lngID] = @lngID;
 END
 GO
@@ -5728,7 +11532,6 @@ CREATE PROCEDURE [dbo].[prCustPostDatedCheque_Save]
     @bitIsDeposited bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblCustPostDatedCheque] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblCustPostDatedCheque] SET
@@ -5754,7 +11557,6 @@ CREATE PROCEDURE [dbo].[prVendPostDatedCheque_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblVendPostDatedCheque] WHERE [lngID] = @lngID;
 END
 GO
@@ -5769,7 +11571,6 @@ CREATE PROCEDURE [dbo].[prVendPostDatedCheque_Save]
     @bitIsDeposited bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblVendPostDatedCheque] WHERE [lngID] = @lngID)
     BEGIN
         UPDATE [dbo].[tblVendPostDatedCheque] SET
@@ -5841,7 +11642,6 @@ CREATE PROCEDURE [dbo].[prDocuments_Delete]
     @lngDocumentID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblDocuments] WHERE [lngDocumentID] = @lngDocumentID;
 END
 GO
@@ -5864,7 +11664,6 @@ CREATE PROCEDURE [dbo].[prDocuments_Save]
     @bitPosted bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngDocumentID IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblDocuments] WHERE [lngDocumentID] = @lngDocumentID)
     BEGIN
         UPDATE [dbo].[tblDocuments] SET
@@ -5935,7 +11734,6 @@ CREATE PROCEDURE [dbo].[prGLSegmentSetup_Delete]
     @intSegmentSetupId int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblGLSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId;
 END
 GO
@@ -5951,7 +11749,6 @@ CREATE PROCEDURE [dbo].[prGLSegmentSetup_Save]
     @intGroupCode int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @intSegmentSetupId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblGLSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId)
     BEGIN
         UPDATE [dbo].[tblGLSegmentSetup] SET
@@ -6067,7 +11864,6 @@ CREATE PROCEDURE [dbo].[prGLSegmentFormatSetup_Save]
     @bitIsUsed bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblGLSegmentFormatSetup] WHERE [strGLAccountSegment] = @strGLAccountSegment)
         UPDATE [dbo].[tblGLSegmentFormatSetup] SET
             [strSeg1Name] = ISNULL(@strSeg1Name, [strSeg1Name]),
@@ -6137,7 +11933,6 @@ CREATE PROCEDURE [dbo].[prItemSegmentSetup_Save]
     @strOldInvNumConv nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @intSegmentSetupId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblItemSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId)
     BEGIN
         UPDATE [dbo].[tblItemSegmentSetup] SET
@@ -6162,7 +11957,6 @@ CREATE PROCEDURE [dbo].[prItemSegmentSetup_Delete]
     @intSegmentSetupId int = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblItemSegmentSetup] WHERE [intSegmentSetupId] = @intSegmentSetupId;
 END
 GO
@@ -6220,7 +12014,6 @@ CREATE PROCEDURE [dbo].[prItemSegmentFormatSetup_Save]
     @strOldInvNumConv nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblItemSegmentFormatSetup] WHERE [strInvNumConv] = @strInvNumConv)
         UPDATE [dbo].[tblItemSegmentFormatSetup] SET
             [strDesc] = ISNULL(@strDesc, [strDesc]),
@@ -6267,7 +12060,6 @@ CREATE PROCEDURE [dbo].[prVendorRecon_Save]
     @strComment nvarchar(max) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngVenReconId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblVendorRecon] WHERE [lngVenReconId] = @lngVenReconId)
     BEGIN
         UPDATE [dbo].[tblVendorRecon] SET
@@ -6321,7 +12113,6 @@ CREATE PROCEDURE [dbo].[prVendorReconRE_Save]
     @strComment nvarchar(max) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblVendorReconRE] WHERE [strREName] = @strREName)
         UPDATE [dbo].[tblVendorReconRE] SET
             [strVendorNo] = ISNULL(@strVendorNo, [strVendorNo]),
@@ -6362,7 +12153,6 @@ CREATE PROCEDURE [dbo].[prVendorReconRE_Delete]
     @strREName nvarchar(255) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblVendorReconRE] WHERE [strREName] = @strREName;
 END
 GO
@@ -6383,7 +12173,6 @@ CREATE PROCEDURE [dbo].[prVendorReconReasons_Save]
     @bitInactive bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF @lngId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblVendorReconReasons] WHERE [lngId] = @lngId)
     BEGIN
         UPDATE [dbo].[tblVendorReconReasons] SET
@@ -6405,7 +12194,6 @@ CREATE PROCEDURE [dbo].[prVendorReconReasons_Delete]
     @lngID bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblVendorReconReasons] WHERE [lngId] = @lngId;
 END
 GO
@@ -6426,7 +12214,6 @@ CREATE PROCEDURE [dbo].[prAcctBudgets_Save]
     @decPeriod12 decimal(19,4) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblAcctBudgets] WHERE [intGLNumber] = @intGLNumber)
         UPDATE [dbo].[tblAcctBudgets] SET
             [decPeriod1] = ISNULL(@decPeriod1, [decPeriod1]),
@@ -6454,7 +12241,6 @@ CREATE PROCEDURE [dbo].[prBankRecAccts_Save]
     @intInterestExp nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblBankRecAccts] WHERE [intGLNumber] = @intGLNumber)
         UPDATE [dbo].[tblBankRecAccts] SET
             [intInterestRev] = ISNULL(@intInterestRev, [intInterestRev]),
@@ -6481,7 +12267,6 @@ CREATE PROCEDURE [dbo].[prContractBillTypes_Save]
     @dteTerminateOn datetime = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     IF EXISTS (SELECT 1 FROM [dbo].[tblContractBillTypes] WHERE [strContBillType] = @strContBillType)
         UPDATE [dbo].[tblContractBillTypes] SET
             [strContBillTypeDesc] = ISNULL(@strContBillTypeDesc, [strContBillTypeDesc]),
@@ -6518,13 +12303,12 @@ CREATE PROCEDURE [dbo].[prContractBillTypes_Delete]
     @strContBillType nvarchar(100) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
     DELETE FROM [dbo].[tblContractBillTypes] WHERE [strContBillType] = @strContBillType;
 END
 GO
 
 CREATE PROCEDURE [dbo].[prInvLocationBin_Save]
-    @SQlngId bigint = NULL,
+    @SQlngId bigint = NULL OUTPUT,
     @SQstrLocationName nvarchar(255) = NULL,
     @SQstrBinCode nvarchar(100) = NULL,
     @SQstrDescription nvarchar(255) = NULL,
@@ -6537,11 +12321,9 @@ CREATE PROCEDURE [dbo].[prInvLocationBin_Save]
     @SQbitInactive bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
-    IF @SQlngId IS NOT NULL AND EXISTS (SELECT 1 FROM [dbo].[tblInvLocationBin] WHERE [lngId] = @SQlngId)
-    BEGIN
-        UPDATE [dbo].[tblInvLocationBin] SET
-            [strLocationName] = ISNULL(@SQstrLocationName, [strLocationName]),
+    IF @SQlngId IS NOT NULL AND @SQlngId <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblInvLocBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblInvLocBin] SET
+            [strLocName] = ISNULL(@SQstrLocationName, [strLocName]),
             [strBinCode] = ISNULL(@SQstrBinCode, [strBinCode]),
             [strDescription] = ISNULL(@SQstrDescription, [strDescription]),
             [decCapacity] = ISNULL(@SQdecCapacity, [decCapacity]),
@@ -6552,28 +12334,12 @@ BEGIN
             [bitStockingBin] = ISNULL(@SQbitStockingBin, [bitStockingBin]),
             [bitInactive] = ISNULL(@SQbitInactive, [bitInactive])
         WHERE [lngId] = @SQlngId;
-        SELECT @SQlngId;
-    END
     ELSE
     BEGIN
-        INSERT INTO [dbo].[tblInvLocationBin] ([strLocationName], [strBinCode], [strDescription], [decCapacity], [strCapacityUnit], [bitPickingBin], [bitReceivingBin], [bitProductionBin], [bitStockingBin], [bitInactive])
+        INSERT INTO [dbo].[tblInvLocBin] ([strLocName], [strBinCode], [strDescription], [decCapacity], [strCapacityUnit], [bitPickingBin], [bitReceivingBin], [bitProductionBin], [bitStockingBin], [bitInactive])
         VALUES (@SQstrLocationName, @SQstrBinCode, @SQstrDescription, ISNULL(@SQdecCapacity, 0), @SQstrCapacityUnit, ISNULL(@SQbitPickingBin, 0), ISNULL(@SQbitReceivingBin, 0), ISNULL(@SQbitProductionBin, 0), ISNULL(@SQbitStockingBin, 0), ISNULL(@SQbitInactive, 0));
-        SELECT CAST(SCOPE_IDENTITY() AS bigint);
+        SET @SQlngId = SCOPE_IDENTITY();
     END
-END
-GO
-
-CREATE PROCEDURE [dbo].[prInvLocationBin_Search]
-    @SQstrLocationName nvarchar(255) = NULL,
-    @SQBinCode nvarchar(100) = NULL,
-    @SQSearchText nvarchar(255) = NULL
-AS
-BEGIN
-    SET NOCOUNT ON;
-    SELECT t.[lngId], t.[strLocationName], t.[strBinCode], t.[strDescription], t.[decCapacity], t.[strCapacityUnit], t.[bitPickingBin], t.[bitReceivingBin], t.[bitProductionBin], t.[bitStockingBin], t.[bitInactive], t.[strLocName]
-    FROM [dbo].[tblInvLocationBin] t
-    WHERE (@SQstrLocationName IS NULL OR t.[strLocationName] = @SQstrLocationName)
-    ORDER BY t.[lngId];
 END
 GO
 
@@ -6582,8 +12348,7 @@ CREATE PROCEDURE [dbo].[prInvLocationBin_Delete]
     @SQstrLocationName nvarchar(255) = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
-    DELETE FROM [dbo].[tblInvLocationBin] WHERE [strBinCode] = @SQstrBinCode AND [strLocationName] = @SQstrLocationName;
+    DELETE FROM [dbo].[tblInvLocBin] WHERE [strBinCode] = @SQstrBinCode AND [strLocName] = @SQstrLocationName;
 END
 GO
 
@@ -6599,18 +12364,17 @@ CREATE PROCEDURE [dbo].[prInvBinExt_Save]
     @SQbitDefault bit = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
-    IF EXISTS (SELECT 1 FROM [dbo].[tblInvBinExt] WHERE [strPartNumber] = @SQstrPartNumber AND [strLocationName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId)
-        UPDATE [dbo].[tblInvBinExt] SET
+    IF EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] WHERE [strPartNumber] = @SQstrPartNumber AND [strLocName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId)
+        UPDATE [dbo].[tblInvExtBin] SET
             [decAvail] = ISNULL(@SQdecAvail, [decAvail]),
             [decAlloc] = ISNULL(@SQdecAlloc, [decAlloc]),
             [decOnHand] = ISNULL(@SQdecOnHand, [decOnHand]),
             [decMaximumQty] = ISNULL(@SQdecMaximumQty, [decMaximumQty]),
             [bitAllowed] = ISNULL(@SQbitAllowed, [bitAllowed]),
             [bitDefault] = ISNULL(@SQbitDefault, [bitDefault])
-        WHERE [strPartNumber] = @SQstrPartNumber AND [strLocationName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId;
+        WHERE [strPartNumber] = @SQstrPartNumber AND [strLocName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId;
     ELSE
-        INSERT INTO [dbo].[tblInvBinExt] ([strPartNumber], [strLocationName], [lngBinId], [decAvail], [decAlloc], [decOnHand], [decMaximumQty], [bitAllowed], [bitDefault])
+        INSERT INTO [dbo].[tblInvExtBin] ([strPartNumber], [strLocName], [lngBinId], [decAvail], [decAlloc], [decOnHand], [decMaximumQty], [bitAllowed], [bitDefault])
         VALUES (@SQstrPartNumber, @SQstrLocationName, @SQlngBinId, ISNULL(@SQdecAvail, 0), ISNULL(@SQdecAlloc, 0), ISNULL(@SQdecOnHand, 0), ISNULL(@SQdecMaximumQty, 0), ISNULL(@SQbitAllowed, 0), ISNULL(@SQbitDefault, 0));
 END
 GO
@@ -6621,8 +12385,7 @@ CREATE PROCEDURE [dbo].[prInvBinExt_Delete]
     @SQlngBinId bigint = NULL
 AS
 BEGIN
-    SET NOCOUNT ON;
-    DELETE FROM [dbo].[tblInvBinExt] WHERE [strPartNumber] = @SQstrPartNumber AND [strLocationName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId;
+    DELETE FROM [dbo].[tblInvExtBin] WHERE [strPartNumber] = @SQstrPartNumber AND [strLocName] = @SQstrLocationName AND [lngBinId] = @SQlngBinId;
 END
 GO
 
@@ -6631,7 +12394,7 @@ CREATE PROCEDURE [dbo].[prCompany_Select]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT t.[strName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strCountry], t.[strPhone1], t.[strPhone2], t.[strFax], t.[strEmail], t.[strCK], t.[strVAT], t.[strCountryCode], t.[strCoSerial], t.[strCloudUsername], t.[strCloudPassword], t.[dteLYStarted], t.[dteLYEnded], t.[dteYearStarts], t.[dteYearEnds], t.[dteEarliestTran], t.[dtePeriodClose], t.[imgLogo]
+    SELECT t.[strName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strCountry], t.[strPhone1], t.[strPhone2], t.[strFax], t.[strEmail], t.[strCK], t.[strVAT], t.[dteLYStarted], t.[dteLYEnded], t.[dteYearStarts], t.[dteYearEnds], t.[dteEarliestTran], t.[dtePeriodClose], t.[strCountryCode], t.[imgLogo], t.[strCoSerial], t.[strCloudUsername], t.[strCloudPassword]
     FROM [dbo].[tblCompany] t
     WHERE t.[strName] = @strName
     ORDER BY t.[strName];
@@ -6642,7 +12405,7 @@ CREATE PROCEDURE [dbo].[prCompanyOptions_SelectAll]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT CAST(t.[bitAPDefDept] AS int) AS [bitAPDefDept], CAST(t.[bitARDefDept] AS int) AS [bitARDefDept], CAST(t.[bitAutoApplyCreditNotes] AS int) AS [bitAutoApplyCreditNotes], t.[intAirProvider], t.[intAPAuthReq], t.[intAPCreateReturn], t.[intAPOverReceiving], t.[intAPPartDeliveries], t.[intAPRefChk], t.[intAPRefReq], t.[intARAuthReq], t.[intARCreateReturn], t.[intBlockOnOverdueINV], t.[intBlockOnOverdueORD], t.[intCNReasonReq], t.[intDecimalQuantity], t.[intDefUpdateBank], t.[intDepreciationCalculationMethod], CAST(t.[intGLMode] AS int) AS [intGLMode], t.[intGPCalcInvLevel], t.[intGPCalcLPP], t.[intOverCreditLimit], t.[intPayCodeConSeg1CharCount], t.[intPayCodeConSeg2CharCount], t.[intPayCodeConvention], t.[intPayPeriod1], t.[intPayPeriod2], t.[intPayPeriod3], t.[intPDepartmentReq], t.[intPOSAuthReq], t.[intProcessDocs], t.[intProcessDocsP], t.[intRDepartmentReq], t.[intRecCodeConSeg1CharCount], t.[intRecCodeConSeg2CharCount], t.[intRecCodeConvention], t.[intRecPeriod1], t.[intRecPeriod2], t.[intRecPeriod3], t.[intRefChk], t.[intRefReq], t.[intReportTimeout], t.[intReportTimeoutVPN], t.[intReqPay], t.[intReqRec], t.[intSalesPersonReq], t.[intSMTPPort], t.[intSpellMode], t.[strAirAccNo], t.[strAirKey], t.[strAirPassword], t.[strAirURL], t.[strAirUsername], t.[strAutoINV], t.[strAutoPI], t.[strAutoPO], t.[strAutoQU], t.[strAutoRQ], t.[strAutoSMSInv], t.[strAutoSMSQu], t.[strAutoSMSSO], t.[strAutoSO], t.[strEmailFrom], t.[strFHQPricelist], t.[strPayCodeConSeg1CharType], t.[strPayCodeConSeg2CharType], t.[strRecCodeConSeg1CharType], t.[strRecCodeConSeg2CharType], t.[strSMTP], t.[strSMTPPwd], t.[strSMTPUser], t.[bitAddSignature], t.[bitAirAllowDocumentCrediting], t.[bitAPAllowProcessTotal], t.[bitAPAutoPrintInv], t.[bitAPClearDocs], t.[bitAPPmtRequiresApprovals], t.[bitARAllowProcessTotal], t.[bitARAutoPrintInv], t.[bitARClearDocs], t.[bitARCompoundedInt], t.[bitARDefSP], t.[bitARDelAdvSO], t.[bitARIncludeOpenOrdersInCreditLimit], t.[blnARRequestVAT], t.[bitARSalesPersonLevel], t.[bitARShowPricesDAPrint], t.[bitARShowPricesDAProcess], t.[bitARSplitPmtOnCOD], t.[bitAutoInvokeDA], t.[bitAutoInvokeGRV], t.[bitAutoSMSInv], t.[butAutoSMSQu], t.[bitAutoSMSSO], t.[bitBlockDesc], t.[bitBlockDescP], t.[bitBlockOnOverdueORDConvert], t.[bitBlockOrigInvReprint], t.[bitBlockUnit], t.[bitBlockUnitP], t.[bitCentersPOS], t.[bitCreditRequestActive], t.[bitCurrencyHasDecimal], t.[bitDisableAirtime], t.[bitDSAutoPrintInv], t.[bitDSValidateDailySales], t.[bitFHQRequireApproval], t.[bitGRVBlindReceive], t.[bitHighPriority], t.[bitInvAdjustWHTransferCost], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvImgOnCR], t.[bitInvImgOnPI], t.[bitInvImgOnPO], t.[bitInvImgOnPQ], t.[bitInvImgOnSFHQ], t.[bitInvImgOnSI], t.[bitInvImgOnSO], t.[bitInvImgOnSQ], t.[bitInvLotsOverUnder], t.[bitInvPay], t.[bitInvRec], t.[bitInvSessOnly], t.[bitItemNumConvActive], t.[bitJELinked], t.[bitNegInv], t.[bitNegInvMovingAvg], t.[bitNonIntegrated], t.[bitNonIntegratedChanged], t.[bitOverCreditLimitConvert], t.[bitPCAllocPerc], t.[bitPCInvAdj], t.[bitPCJournal], t.[bitPCPurch], t.[bitPCRecPayJnl], t.[bitPCSales], t.[bitPOSEnableCenters], t.[bitPOSEnableUDF], t.[bitPOSEnableUpsell], t.[bitProjAllowPostInactive], t.[bitProjDelAdvice], t.[bitProjFHQuotes], t.[bitProjGRV], t.[bitProjJournal], t.[bitProjPurch], t.[bitProjRecPayJnl], t.[bitProjSales], t.[bitQSUseMarkup], t.[bitReadReceipt], t.[bitSendDirect], t.[bitSendOutlook], t.[bitSessionFuture], t.[bitSMSAuto], t.[bitSMTPAuth], t.[bitSMTPRequireSSL], t.[bitSortInvDesc], t.[bitStockTakeMethod], t.[bitTransFuture], t.[bitUDFinCat], t.[bitUseCredit], t.[bitVendStockCodes], t.[bitWHAutoAssignPT], t.[bitWHAutoPrintInv], t.[bitWithholdingTaxAP], t.[bitWithholdingTaxAR], t.[decARMinValueForVAT], t.[decCreditAmt], t.[decCreditBlockSILimit], t.[decCreditBlockSOLimit], t.[decQSPct], t.[decRecIntRate]
+    SELECT t.[bitAddSignature], t.[bitAirAllowDocumentCrediting], t.[bitAPAllowProcessTotal], t.[bitAPAutoPrintInv], t.[bitAPClearDocs], CAST(t.[bitAPDefDept] AS int) AS [bitAPDefDept], t.[bitAPPmtRequiresApprovals], t.[bitARAllowProcessTotal], t.[bitARAutoPrintInv], t.[bitARClearDocs], t.[bitARCompoundedInt], CAST(t.[bitARDefDept] AS int) AS [bitARDefDept], t.[bitARDefSP], t.[bitARDelAdvSO], t.[bitARIncludeOpenOrdersInCreditLimit], t.[blnARRequestVAT], t.[bitARSalesPersonLevel], t.[bitARShowPricesDAPrint], t.[bitARShowPricesDAProcess], t.[bitARSplitPmtOnCOD], CAST(t.[bitAutoApplyCreditNotes] AS int) AS [bitAutoApplyCreditNotes], t.[bitAutoInvokeDA], t.[bitAutoInvokeGRV], t.[bitAutoSMSInv], t.[butAutoSMSQu], t.[bitAutoSMSSO], t.[bitBlockDesc], t.[bitBlockDescP], t.[bitBlockOnOverdueORDConvert], t.[bitBlockOrigInvReprint], t.[bitBlockUnit], t.[bitBlockUnitP], t.[bitCentersPOS], t.[bitCreditRequestActive], t.[bitCurrencyHasDecimal], t.[bitDisableAirtime], t.[bitDSAutoPrintInv], t.[bitDSValidateDailySales], t.[bitFHQRequireApproval], t.[bitGRVBlindReceive], t.[bitHighPriority], t.[bitInvAdjustWHTransferCost], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvImgOnCR], t.[bitInvImgOnPI], t.[bitInvImgOnPO], t.[bitInvImgOnPQ], t.[bitInvImgOnSFHQ], t.[bitInvImgOnSI], t.[bitInvImgOnSO], t.[bitInvImgOnSQ], t.[bitInvLotsOverUnder], t.[bitInvPay], t.[bitInvRec], t.[bitInvSessOnly], t.[bitItemNumConvActive], t.[bitJELinked], t.[bitNegInv], t.[bitNegInvMovingAvg], t.[bitNonIntegrated], t.[bitNonIntegratedChanged], t.[bitOverCreditLimitConvert], t.[bitPCAllocPerc], t.[bitPCInvAdj], t.[bitPCJournal], t.[bitPCPurch], t.[bitPCRecPayJnl], t.[bitPCSales], t.[bitPOSEnableCenters], t.[bitPOSEnableUDF], t.[bitPOSEnableUpsell], t.[bitProjAllowPostInactive], t.[bitProjDelAdvice], t.[bitProjFHQuotes], t.[bitProjGRV], t.[bitProjJournal], t.[bitProjPurch], t.[bitProjRecPayJnl], t.[bitProjSales], t.[bitQSUseMarkup], t.[bitReadReceipt], t.[bitSendDirect], t.[bitSendOutlook], t.[bitSessionFuture], t.[bitSMSAuto], t.[bitSMTPAuth], t.[bitSMTPRequireSSL], t.[bitSortInvDesc], t.[bitStockTakeMethod], t.[bitTransFuture], t.[bitUDFinCat], t.[bitUseCredit], t.[bitVendStockCodes], t.[bitWHAutoAssignPT], t.[bitWHAutoPrintInv], t.[bitWithholdingTaxAP], t.[bitWithholdingTaxAR], t.[decARMinValueForVAT], t.[decCreditAmt], t.[decCreditBlockSILimit], t.[decCreditBlockSOLimit], t.[decQSPct], t.[decRecIntRate], t.[intAirProvider], t.[intAPAuthReq], t.[intAPCreateReturn], t.[intAPOverReceiving], t.[intAPPartDeliveries], t.[intAPRefChk], t.[intAPRefReq], t.[intARAuthReq], t.[intARCreateReturn], t.[intBlockOnOverdueINV], t.[intBlockOnOverdueORD], t.[intCNReasonReq], t.[intDecimalQuantity], t.[intDefUpdateBank], t.[intDepreciationCalculationMethod], CAST(t.[intGLMode] AS int) AS [intGLMode], t.[intGPCalcInvLevel], t.[intGPCalcLPP], t.[intOverCreditLimit], t.[intPayCodeConSeg1CharCount], t.[intPayCodeConSeg2CharCount], t.[intPayCodeConvention], t.[intPayPeriod1], t.[intPayPeriod2], t.[intPayPeriod3], t.[intPDepartmentReq], t.[intPOSAuthReq], t.[intProcessDocs], t.[intProcessDocsP], t.[intRDepartmentReq], t.[intRecCodeConSeg1CharCount], t.[intRecCodeConSeg2CharCount], t.[intRecCodeConvention], t.[intRecPeriod1], t.[intRecPeriod2], t.[intRecPeriod3], t.[intRefChk], t.[intRefReq], t.[intReportTimeout], t.[intReportTimeoutVPN], t.[intReqPay], t.[intReqRec], t.[intSalesPersonReq], t.[intSMTPPort], t.[intSpellMode], t.[strAirAccNo], t.[strAirKey], t.[strAirPassword], t.[strAirURL], t.[strAirUsername], t.[strAutoINV], t.[strAutoPI], t.[strAutoPO], t.[strAutoQU], t.[strAutoRQ], t.[strAutoSMSInv], t.[strAutoSMSQu], t.[strAutoSMSSO], t.[strAutoSO], t.[strEmailFrom], t.[strFHQPricelist], t.[strPayCodeConSeg1CharType], t.[strPayCodeConSeg2CharType], t.[strRecCodeConSeg1CharType], t.[strRecCodeConSeg2CharType], t.[strSMTP], t.[strSMTPPwd], t.[strSMTPUser]
     FROM [dbo].[tblCoOpts] t
     ;
 END
@@ -6725,7 +12488,7 @@ CREATE PROCEDURE [dbo].[prInv_Search]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT t.[strPartNumber], t.[strDesc], t.[strCategory], t.[intExpAcct], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[intBOMQty], t.[strAddInfo], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[strSellUnit], t.[strSellStockUnit], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[strInvSerialType], t.[strBarCode2], t.[strVoucherCode], t.[strExtendedDesc], t.[intType], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[bitAutoBuild], t.[decStandardCost], t.[bitItemNumConvUsed], t.[decSellFromStock], t.[bitInvSerialType], t.[decRepairCharge], t.[bitVoucherEnabled], t.[decDefSaleQty], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
+    SELECT t.[strPartNumber], t.[strDesc], t.[intType], t.[strCategory], t.[intExpAcct], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[intBOMQty], t.[strAddInfo], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[bitAutoBuild], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[decStandardCost], t.[bitItemNumConvUsed], t.[strSellUnit], t.[strSellStockUnit], t.[decSellFromStock], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[bitInvSerialType], t.[strInvSerialType], t.[decRepairCharge], t.[strBarCode2], t.[bitVoucherEnabled], t.[strVoucherCode], t.[decDefSaleQty], t.[strExtendedDesc], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
     FROM [dbo].[tblInv] t
     WHERE (@strPartNumber IS NULL OR t.[strPartNumber] = @strPartNumber)
       AND (@strDesc IS NULL OR t.[strDesc] = @strDesc)
@@ -6807,7 +12570,7 @@ CREATE PROCEDURE [dbo].[prInv_Select]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT t.[strPartNumber], t.[strDesc], t.[strCategory], t.[intExpAcct], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[intBOMQty], t.[strAddInfo], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[strSellUnit], t.[strSellStockUnit], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[strInvSerialType], t.[strBarCode2], t.[strVoucherCode], t.[strExtendedDesc], t.[intType], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[bitAutoBuild], t.[decStandardCost], t.[bitItemNumConvUsed], t.[decSellFromStock], t.[bitInvSerialType], t.[decRepairCharge], t.[bitVoucherEnabled], t.[decDefSaleQty], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
+    SELECT t.[strPartNumber], t.[strDesc], t.[intType], t.[strCategory], t.[intExpAcct], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[intBOMQty], t.[strAddInfo], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[bitAutoBuild], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[decStandardCost], t.[bitItemNumConvUsed], t.[strSellUnit], t.[strSellStockUnit], t.[decSellFromStock], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[bitInvSerialType], t.[strInvSerialType], t.[decRepairCharge], t.[strBarCode2], t.[bitVoucherEnabled], t.[strVoucherCode], t.[decDefSaleQty], t.[strExtendedDesc], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
     FROM [dbo].[tblInv] t
     WHERE t.[strPartNumber] = @strPartNumber
     ORDER BY t.[strPartNumber];
@@ -6818,7 +12581,7 @@ CREATE PROCEDURE [dbo].[prInv_SelectAll]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT t.[strPartNumber], t.[strDesc], t.[strCategory], t.[intExpAcct], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[intBOMQty], t.[strAddInfo], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[strSellUnit], t.[strSellStockUnit], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[strInvSerialType], t.[strBarCode2], t.[strVoucherCode], t.[strExtendedDesc], t.[intType], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[bitAutoBuild], t.[decStandardCost], t.[bitItemNumConvUsed], t.[decSellFromStock], t.[bitInvSerialType], t.[decRepairCharge], t.[bitVoucherEnabled], t.[decDefSaleQty], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
+    SELECT t.[strPartNumber], t.[strDesc], t.[intType], t.[strCategory], t.[intExpAcct], t.[decCostOnPO], t.[bitUseLPPOnPO], t.[intReorderQty], t.[strBuyUnit], t.[strStockUnit], t.[decBuyToStock], t.[bitAllowPriceChg], t.[dteDateLastSale], t.[dteLastPurchase], t.[decLastPPUnit], t.[dteLastUpdated], t.[bitUseBOM], t.[intBOMQty], t.[strAddInfo], t.[bitInactive], t.[decSumAvail], t.[decSumAlloc], t.[decSumOnHand], t.[decSumValue], t.[decSumOnOrder], t.[decSumOpenQty], t.[decSumOpenValue], t.[decSumValYearStart], t.[decSumQtyYearStart], t.[decSumAmtSoldYTD], t.[decSumAmtSoldLY], t.[decSumQtySoldYTD], t.[decSumQtySoldLY], t.[decSumCOGSYTD], t.[decSumCOGSLY], t.[intSumNumTransYTD], t.[intSumNumTransLY], t.[bitAutoBuild], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strBarCode], t.[decStandardCost], t.[bitItemNumConvUsed], t.[strSellUnit], t.[strSellStockUnit], t.[decSellFromStock], t.[strItemSegment1], t.[strItemSegment2], t.[strItemSegment3], t.[strItemSegment4], t.[strInvNumConv], t.[bitInvSerialType], t.[strInvSerialType], t.[decRepairCharge], t.[strBarCode2], t.[bitVoucherEnabled], t.[strVoucherCode], t.[decDefSaleQty], t.[strExtendedDesc], t.[bitInvExtDescOnSI], t.[bitInvExtDescOnSO], t.[bitInvExtDescOnSQ], t.[bitInvExtDescOnSFHQ], t.[bitInvExtDescOnCR], t.[bitInvExtDescOnPI], t.[bitInvExtDescOnPO], t.[bitInvExtDescOnPQ], t.[bitWebstoreItem], t.[decSumManuf]
     FROM [dbo].[tblInv] t
     ORDER BY t.[strPartNumber];
 END
@@ -6829,7 +12592,7 @@ CREATE PROCEDURE [dbo].[prVendors_Select]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT t.[strVendName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strPhone], t.[strCellPhone], t.[strFax], t.[strEmail], t.[strVAT], t.[strCK], t.[intDelMethod], t.[intExpAcct], t.[strContact], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strTaxCode], t.[strNotes], t.[strVendDesc], t.[strCountry], t.[strTerm], t.[intDept], t.[strCurrency], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strVendCategory], t.[strCountryCode], t.[strTenderType], t.[strWithholdTaxCode], t.[decBalDue], t.[decYTDPurch], t.[decOpenOrders], t.[bitInventoryVendor], t.[bitExpenseVendor], t.[bitInactive], t.[dteLastUpdated], t.[dteSince], t.[uID], t.[decBalDueF], t.[decYTDPurchF], t.[decOpenOrdersF], t.[decTradeDiscPerc], t.[bitWithholdTax]
+    SELECT t.[strVendName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strPhone], t.[strCellPhone], t.[strFax], t.[strEmail], t.[strVAT], t.[strCK], t.[decBalDue], t.[decYTDPurch], t.[decOpenOrders], t.[intDelMethod], t.[bitInventoryVendor], t.[bitExpenseVendor], t.[intExpAcct], t.[bitInactive], t.[dteLastUpdated], t.[strContact], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strTaxCode], t.[dteSince], t.[strNotes], t.[uID], t.[strVendDesc], t.[strCountry], t.[strTerm], t.[intDept], t.[strCurrency], t.[decBalDueF], t.[decYTDPurchF], t.[decOpenOrdersF], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strVendCategory], t.[strCountryCode], t.[strTenderType], t.[decTradeDiscPerc], t.[bitWithholdTax], t.[strWithholdTaxCode]
     FROM [dbo].[tblVendors] t
     WHERE t.[strVendName] = @strVendName
     ORDER BY t.[strVendName];
@@ -6922,6 +12685,632 @@ BEGIN
 END
 GO
 
+CREATE PROCEDURE [dbo].[prUsers_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strUserName], t.[strName], t.[strCellNumber], t.[strEmail], t.[strPassword], t.[blnIsAdmin], t.[blnIsLockedOut], t.[blnMustChange], t.[blnCompany], t.[blnCoFileHandle], t.[blnGL], t.[blnPayables], t.[blnPayPayments], t.[blnReceivables], t.[blnRecReceipts], t.[blnInventory], t.[blnInvAdjust], t.[blnInvCount], t.[blnSMS], t.[blnBusMgr], t.[blnPOS], t.[blnProjects], t.[dteLastLogin], t.[blnCashBook], t.[blnReminders], t.[blnMarketing], t.[blnCollection], t.[blnPOSCash], t.[blnCoAdmin], t.[blnMainSum], t.[blnAcctSets], t.[blnJournal], t.[blnBankTrans], t.[blnBankRecon], t.[blnAPPurch], t.[blnAPTax], t.[blnARCredit], t.[blnARSales], t.[blnARBatch], t.[blnInvPricelists], t.[blnInvLoc], t.[blnInvCats], t.[blnInvAssbly], t.[blnInvTrans], t.[blnSMSCredits], t.[blnPOSDrop], t.[blnBulkSMS], t.[blnGLExpense], t.[blnDeposits], t.[blnInvPDT], t.[blnARPersons], t.[blnAPBatch], t.[blnAPBrowser], t.[blnARBrowser], t.[blnTemplates], t.[blnAREmail], t.[blnWHRec], t.[blnWHPick], t.[blnWHBatch], t.[uID], t.[blnFiles], t.[strLocName], t.[blnCycle], t.[blnInterest], t.[blnAPOrders], t.[blnAPReq], t.[blnAROrders], t.[blnARQuotes], t.[blnARQuSys], t.[blnWHStPick], t.[blnInvBrowser], t.[blnWHShp], t.[blnWHPrPack], t.[blnWHCont], t.[blnWHMani], t.[blnWHShBrow], t.[blnJobCost], t.[blnDept], t.[blnSubLedger], t.[blnCLetters], t.[blnTop20], t.[blnTransTab], t.[blnRecPayJournal], t.[blnARCats], t.[blnInvDiscMatrix], t.[blnARBlockDesc], t.[blnARBlockUnit], t.[blnARBlockDiscount], t.[blnAPBlockDesc], t.[blnAPBlockUnit], t.[blnAPBlockDiscount], t.[blnWHDelDriver], t.[blnWHDelVehicle], t.[blnWHDelRoute], t.[blnARCreditRequests], t.[blnBITab], t.[blnBICubeAdd], t.[blnBICubeEdit], t.[blnBICubeDelete], t.[blnBIViewAdd], t.[blnBIViewEdit], t.[blnBIViewDelete], t.[blnARSendPricelists], t.[blnInvNumConv], t.[blnInvSerialTypes], t.[blnAPCats], t.[blnARPrintPreview], t.[blnARCNChangesAllowed], t.[blnARPriceChangeAllowed], t.[blnAPDNChangesAllowed], t.[blnARInvoiceAdjAllowed], t.[blnARAllowCreditNotesAndRequestItems], t.[blnAPPaymentApprovals], t.[blnInvForecasting], t.[blnInvBarcode], t.[blnInvItemCostUpdater], t.[blnInvItemRenaming], t.[blnAPECOMSettings], t.[blnAPShowStatsOnDocs], t.[blnARShowStatsOnDocs], t.[blnGLOpenItemAlloc], t.[blnGLLR], t.[blnGLLRFin], t.[blnGLLRFinBalSheetStd], t.[blnGLLRFinBalSheetComp], t.[blnGLLRFinIncomeStd], t.[blnGLLRFinIncomeComp], t.[blnGLLRFinIncomeMulti], t.[blnGLLRFinIncomeGP], t.[blnGLLRFinIncomeMini], t.[blnGLLRFinTrialBal], t.[blnGLLRFinPerMovement], t.[blnGLLRFinMultiCompany], t.[blnGLLRTran], t.[blnGLLRTranLedger], t.[blnGLLRTranEntryType], t.[blnGLLRTranTax], t.[blnGLLRTranDocTran], t.[blnGLLRBudgets], t.[blnGLLRBudgetsAmounts], t.[blnGLLRBudgetsCompIncome], t.[blnGLLRBudgetsCompIncomeF], t.[blnGLLRBudgetsCompBalSheet], t.[blnGLLRDept], t.[blnGLLRDeptBalSheetStd], t.[blnGLLRDeptIncomeStd], t.[blnGLLRDeptIncomeComp], t.[blnGLLRDeptTrialBal], t.[blnGLLRDeptLedger], t.[blnGLLRDeptBudgetAmounts], t.[blnGLLRDeptCompIncome], t.[blnGLLRLists], t.[blnGLLRListsAccounts], t.[blnGLLRListsAccountSets], t.[blnGLLRListsJournalCodes], t.[blnGLCR], t.[blnGLCRFin], t.[blnGLCRFinIncome], t.[blnGLCRFinIncomeMulti], t.[blnGLCRTran], t.[blnGLCRTranAlloc], t.[blnGLCRTranAllocMissing], t.[blnGLCRBudget], t.[blnGLCRBudgetCompBudget], t.[blnGLCRLists], t.[blnGLCRListsProfitCenters], t.[blnAPPR], t.[blnAPPRFin], t.[blnAPPRFinVendorAged], t.[blnAPPRTran], t.[blnAPPRTranVendorPurchases], t.[blnAPPRTranPendingPurchaseOrders], t.[blnAPPRTranPendingPurchaseReq], t.[blnAPPRTranVendorTran], t.[blnAPPRLists], t.[blnAPPRListsVendors], t.[blnAPPRListsContacts], t.[blnARRR], t.[blnARRRFin], t.[blnARRRFinCustAged], t.[blnARRRFinCallSheet], t.[blnARRRFinCustStatements], t.[blnARRRFinSalesStatements], t.[blnARRRFinInvoiceGP], t.[blnARRRFinCustProfiability], t.[blnARRRFinCustSalesTargets], t.[blnARRRFinCustSalesTrends], t.[blnARRRFinSPPerf], t.[blnARRRFinSPTargets], t.[blnARRRTran], t.[blnARRRTranCustSales], t.[blnARRRTranSPSales], t.[blnARRRTranSPMissing], t.[blnARRRTranInvoiceDocs], t.[blnARRRTranCashUp], t.[blnARRRTranPendingSalesOrders], t.[blnARRRTranClosedSalesOrders], t.[blnARRRTranCredits], t.[blnARRRTranCustTran], t.[blnARRRTranOpenQuotes], t.[blnARRRLists], t.[blnARRRListsPricelist], t.[blnARRRListsCustomers], t.[blnARRRListsSalesPersons], t.[blnARRRListsContactsList], t.[blnIR], t.[blnIRFin], t.[blnIRFinInvAged], t.[blnIRFinInvValuation], t.[blnIRFinLocSum], t.[blnIRFinInvLoc], t.[blnIRFinInvBin], t.[blnIRFinQuantity], t.[blnIRFinQuantityLoc], t.[blnIRFinInvSalesTargets], t.[blnIRTran], t.[blnIRTranInvSales], t.[blnIRTranInvTran], t.[blnIRTranInvLedger], t.[blnIRTranInvLedgerLoc], t.[blnIRTranNegInvCorrections], t.[blnIRTranPricelistChangeLog], t.[blnIRTranSegInvMovement], t.[blnIRTranSegInvSales], t.[blnIRTranSerializedItemTracking], t.[blnIRLists], t.[blnIRListsPricing], t.[blnIRListsInventory], t.[blnIRListsStockCountSheets], t.[blnIRListsAdjustments], t.[blnWR], t.[blnWROrders], t.[blnWROrdersPendingPurchaseOrders], t.[blnWROrdersPendingSalesOrders], t.[blnPOSR], t.[blnPOSRFin], t.[blnPOSRFinDrawerClosing], t.[blnPOSRFinCashierVariance], t.[blnPOSRLists], t.[blnPOSRListsCashDrawers], t.[blnBR], t.[blnBRProj], t.[blnBRProjTender], t.[blnBRProjAlloc], t.[blnBRProjMissingAllow], t.[blnBRProjSalesMatrix], t.[blnBRProjPurchMatrix], t.[blnBRProjCombinedMatrix], t.[blnBRProjActvsBudget], t.[blnBRAdmin], t.[blnBRAdminHistory], t.[blnSMSRLog], t.[blnGLJournalReports], t.[blnGLTransactionReports], t.[blnAPPaymentsReports], t.[blnAPTransactionsReports], t.[blnARReceiptsReports], t.[blnARTransactionsReports], t.[blnISalesReports], t.[blnITransactionsReports], t.[blnSMSR], t.[blnFHQCanApprove], t.[blnFHQCreatePurchaseOrder], t.[blnARViewMarginPercentage], t.[blnAPPendingPayApprovals], t.[blnGLLRTranCashBook], t.[blnAPPRTranVendAccrual], t.[blnIRListsItemWhereUsed], t.[blnIRTranBillOfMaterials], t.[blnAPBulkRFQ], t.[blnInvProdSchedule], t.[blnIRListsProductionSchedule], t.[blnAPPRTranBulkRFQ], t.[blnRecReceiptsReversal], t.[blnARRRTranSalesSummary], t.[blnDashMain], t.[blnDashAR], t.[blnARChangeCustOnSO], t.[blnARChangeCustOnSQ], t.[blnAPOrdersRemove], t.[blnAPReqRemove], t.[blnAROrdersRemove], t.[blnARQuotesRemove], t.[blnARCreditRequestsRemove], t.[blnAPBlockTax], t.[blnARBlockTax], t.[blnAPBulkRFQRemove], t.[blnARQuSysRemove], t.[blnWHStPickRemove], t.[blnWHRecRemove], t.[blnWHShpRemove], t.[blnWHContRemove], t.[blnARMatrixType], t.[blnARMatrixTypeEdit], t.[blnARMatrixTypeRemove], t.[blnIRTranInvEfficiency], t.[blnInvLotNumExpiryDates], t.[blnARRRTranMatrixTypeChangeLog], t.[blnInvBulkLabelPrinting], t.[bitInvVoucher], t.[blnInvShowItemCost], t.[bitInvWebstoreSync], t.[strSalesName], t.[intARDept], t.[intAPDept], t.[bitARVoucerReprint], t.[blnARChangeDocInfo], t.[blnAPChangeDocInfo], t.[blnFADepreciateAsset], t.[blnFAAssets], t.[blnFAAssetTypes], t.[blnFADepreciationMethods], t.[blnFACostTypes], t.[blnFADisposalMethods], t.[blnFAR], t.[blnFARSummary], t.[blnFARAssetListing], t.[blnFARDisposals], t.[blnFARDepreciationListing], t.[blnFARAssetPurchases], t.[blnFARAssetEfficiency], t.[blnIRListsInvIntReq], t.[blnFAAssetsDisposal], t.[blnFAAssetsLocations], t.[blnFARAssetRegister], t.[blnDashAP], t.[blnDashInventory], t.[blnDashWarehouse], t.[blnDashBusiness]
+    FROM [dbo].[tblUsers] t
+    ORDER BY t.[strUserName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustomers_Select]
+    @strCustName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCustName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strPhone], t.[strCellPhone], t.[strFax], t.[strEmail], t.[strVAT], t.[strCK], t.[decBalDue], t.[decYTDPurch], t.[decOpenOrders], t.[intDelMethod], t.[bitCreditCtrl], t.[decCreditLimit], t.[bitCreditHold], t.[bitInactive], t.[dteUpdated], t.[strContact], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strTaxCode], t.[dteSince], t.[strNotes], t.[strPricelist], t.[uID], t.[decIntRate], t.[strCustDesc], t.[strCountry], t.[strTerm], t.[intDept], t.[strCurrency], t.[decBalDueF], t.[decYTDPurchF], t.[decOpenOrdersF], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strEmailInv], t.[strEmailStat], t.[strCustCategory], t.[strCountryCode], t.[strTenderType], t.[decTradeDiscPerc], t.[decCreditLimitOverride], t.[dteCreditLimitExpiryDate], t.[intPartialBackorders], t.[bitWithholdTax], t.[strWithholdTaxCode], t.[strINVFormDocName], t.[strORDFormDocName], t.[bitMatrixType], t.[strMatrixType], t.[strParentCust], t.[strValueBased], t.[bitInvWorkflowNew], t.[bitInvWorkflowDA], t.[bitInvWorkflowSO], t.[strWebsite], t.[strRSTTerminalSync], t.[strContact2], t.[strSuburb], t.[strEmailOso], t.[intNAPrintMethod], t.[strDelMethodCode]
+    FROM [dbo].[tblCustomers] t
+    WHERE t.[strCustName] = @strCustName
+    ORDER BY t.[strCustName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prCustomers_Search]
+    @strUserName nvarchar(255) = NULL,
+    @blnBPToolsMode bit = NULL,
+    @strCustName nvarchar(255) = NULL,
+    @strStreet1 nvarchar(100) = NULL,
+    @strStreet2 nvarchar(100) = NULL,
+    @strCity nvarchar(100) = NULL,
+    @strProvince nvarchar(100) = NULL,
+    @strPostal nvarchar(100) = NULL,
+    @strPhone nvarchar(100) = NULL,
+    @strCellPhone nvarchar(100) = NULL,
+    @strFax nvarchar(100) = NULL,
+    @strEmail nvarchar(255) = NULL,
+    @strVAT nvarchar(100) = NULL,
+    @strCK nvarchar(100) = NULL,
+    @decBalDue decimal(19,4) = NULL,
+    @decYTDPurch decimal(19,4) = NULL,
+    @decOpenOrders decimal(19,4) = NULL,
+    @intDelMethod int = NULL,
+    @bitCreditCtrl bit = NULL,
+    @decCreditLimit decimal(19,4) = NULL,
+    @bitCreditHold bit = NULL,
+    @bitInactive bit = NULL,
+    @strContact nvarchar(100) = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strTaxCode nvarchar(100) = NULL,
+    @strNotes nvarchar(max) = NULL,
+    @strPricelist nvarchar(100) = NULL,
+    @decIntRate decimal(19,4) = NULL,
+    @strCustDesc nvarchar(255) = NULL,
+    @strCountry nvarchar(100) = NULL,
+    @strTerm nvarchar(100) = NULL,
+    @intDept int = NULL,
+    @strCurrency nvarchar(10) = NULL,
+    @decBalDueF decimal(19,4) = NULL,
+    @decYTDPurchF decimal(19,4) = NULL,
+    @decOpenOrdersF decimal(19,4) = NULL,
+    @strField7 nvarchar(100) = NULL,
+    @strField8 nvarchar(100) = NULL,
+    @strField9 nvarchar(100) = NULL,
+    @strField10 nvarchar(100) = NULL,
+    @strField11 nvarchar(100) = NULL,
+    @strField12 nvarchar(100) = NULL,
+    @strEmailInv nvarchar(255) = NULL,
+    @strEmailStat nvarchar(255) = NULL,
+    @strCustCategory nvarchar(100) = NULL,
+    @strCountryCode nvarchar(100) = NULL,
+    @strTenderType nvarchar(100) = NULL,
+    @decTradeDiscPerc decimal(19,4) = NULL,
+    @decCreditLimitOverride decimal(19,4) = NULL,
+    @intPartialBackorders int = NULL,
+    @bitWithholdTax bit = NULL,
+    @strWithholdTaxCode nvarchar(100) = NULL,
+    @strINVFormDocName nvarchar(255) = NULL,
+    @strORDFormDocName nvarchar(255) = NULL,
+    @bitMatrixType bit = NULL,
+    @strMatrixType nvarchar(100) = NULL,
+    @strParentCust nvarchar(100) = NULL,
+    @strValueBased nvarchar(100) = NULL,
+    @bitInvWorkflowNew bit = NULL,
+    @bitInvWorkflowDA bit = NULL,
+    @bitInvWorkflowSO bit = NULL,
+    @strWebsite nvarchar(100) = NULL,
+    @strRSTTerminalSync nvarchar(100) = NULL,
+    @strContact2 nvarchar(100) = NULL,
+    @strSuburb nvarchar(100) = NULL,
+    @strEmailOso nvarchar(255) = NULL,
+    @intNAPrintMethod int = NULL,
+    @strDelMethodCode nvarchar(100) = NULL,
+    @dteUpdated datetime = NULL,
+    @dteSince datetime = NULL,
+    @uID uniqueidentifier = NULL,
+    @dteCreditLimitExpiryDate datetime = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[strCustName], t.[strStreet1], t.[strStreet2], t.[strCity], t.[strProvince], t.[strPostal], t.[strPhone], t.[strCellPhone], t.[strFax], t.[strEmail], t.[strVAT], t.[strCK], t.[decBalDue], t.[decYTDPurch], t.[decOpenOrders], t.[intDelMethod], t.[bitCreditCtrl], t.[decCreditLimit], t.[bitCreditHold], t.[bitInactive], t.[dteUpdated], t.[strContact], t.[strField1], t.[strField2], t.[strField3], t.[strField4], t.[strField5], t.[strField6], t.[strTaxCode], t.[dteSince], t.[strNotes], t.[strPricelist], t.[uID], t.[decIntRate], t.[strCustDesc], t.[strCountry], t.[strTerm], t.[intDept], t.[strCurrency], t.[decBalDueF], t.[decYTDPurchF], t.[decOpenOrdersF], t.[strField7], t.[strField8], t.[strField9], t.[strField10], t.[strField11], t.[strField12], t.[strEmailInv], t.[strEmailStat], t.[strCustCategory], t.[strCountryCode], t.[strTenderType], t.[decTradeDiscPerc], t.[decCreditLimitOverride], t.[dteCreditLimitExpiryDate], t.[intPartialBackorders], t.[bitWithholdTax], t.[strWithholdTaxCode], t.[strINVFormDocName], t.[strORDFormDocName], t.[bitMatrixType], t.[strMatrixType], t.[strParentCust], t.[strValueBased], t.[bitInvWorkflowNew], t.[bitInvWorkflowDA], t.[bitInvWorkflowSO], t.[strWebsite], t.[strRSTTerminalSync], t.[strContact2], t.[strSuburb], t.[strEmailOso], t.[intNAPrintMethod], t.[strDelMethodCode]
+    FROM [dbo].[tblCustomers] t
+    WHERE (@strCustName IS NULL OR t.[strCustName] = @strCustName)
+      AND (@strStreet1 IS NULL OR t.[strStreet1] = @strStreet1)
+      AND (@strStreet2 IS NULL OR t.[strStreet2] = @strStreet2)
+      AND (@strCity IS NULL OR t.[strCity] = @strCity)
+      AND (@strProvince IS NULL OR t.[strProvince] = @strProvince)
+      AND (@strPostal IS NULL OR t.[strPostal] = @strPostal)
+      AND (@strPhone IS NULL OR t.[strPhone] = @strPhone)
+      AND (@strCellPhone IS NULL OR t.[strCellPhone] = @strCellPhone)
+      AND (@strFax IS NULL OR t.[strFax] = @strFax)
+      AND (@strEmail IS NULL OR t.[strEmail] = @strEmail)
+      AND (@strVAT IS NULL OR t.[strVAT] = @strVAT)
+      AND (@strCK IS NULL OR t.[strCK] = @strCK)
+      AND (@decBalDue IS NULL OR t.[decBalDue] = @decBalDue)
+      AND (@decYTDPurch IS NULL OR t.[decYTDPurch] = @decYTDPurch)
+      AND (@decOpenOrders IS NULL OR t.[decOpenOrders] = @decOpenOrders)
+      AND (@intDelMethod IS NULL OR t.[intDelMethod] = @intDelMethod)
+      AND (@bitCreditCtrl IS NULL OR t.[bitCreditCtrl] = @bitCreditCtrl)
+      AND (@decCreditLimit IS NULL OR t.[decCreditLimit] = @decCreditLimit)
+      AND (@bitCreditHold IS NULL OR t.[bitCreditHold] = @bitCreditHold)
+      AND (@bitInactive IS NULL OR t.[bitInactive] = @bitInactive)
+      AND (@strContact IS NULL OR t.[strContact] = @strContact)
+      AND (@strField1 IS NULL OR t.[strField1] = @strField1)
+      AND (@strField2 IS NULL OR t.[strField2] = @strField2)
+      AND (@strField3 IS NULL OR t.[strField3] = @strField3)
+      AND (@strField4 IS NULL OR t.[strField4] = @strField4)
+      AND (@strField5 IS NULL OR t.[strField5] = @strField5)
+      AND (@strField6 IS NULL OR t.[strField6] = @strField6)
+      AND (@strTaxCode IS NULL OR t.[strTaxCode] = @strTaxCode)
+      AND (@strPricelist IS NULL OR t.[strPricelist] = @strPricelist)
+      AND (@decIntRate IS NULL OR t.[decIntRate] = @decIntRate)
+      AND (@strCustDesc IS NULL OR t.[strCustDesc] = @strCustDesc)
+      AND (@strCountry IS NULL OR t.[strCountry] = @strCountry)
+      AND (@strTerm IS NULL OR t.[strTerm] = @strTerm)
+      AND (@intDept IS NULL OR t.[intDept] = @intDept)
+      AND (@strCurrency IS NULL OR t.[strCurrency] = @strCurrency)
+      AND (@decBalDueF IS NULL OR t.[decBalDueF] = @decBalDueF)
+      AND (@decYTDPurchF IS NULL OR t.[decYTDPurchF] = @decYTDPurchF)
+      AND (@decOpenOrdersF IS NULL OR t.[decOpenOrdersF] = @decOpenOrdersF)
+      AND (@strField7 IS NULL OR t.[strField7] = @strField7)
+      AND (@strField8 IS NULL OR t.[strField8] = @strField8)
+      AND (@strField9 IS NULL OR t.[strField9] = @strField9)
+      AND (@strField10 IS NULL OR t.[strField10] = @strField10)
+      AND (@strField11 IS NULL OR t.[strField11] = @strField11)
+      AND (@strField12 IS NULL OR t.[strField12] = @strField12)
+      AND (@strEmailInv IS NULL OR t.[strEmailInv] = @strEmailInv)
+      AND (@strEmailStat IS NULL OR t.[strEmailStat] = @strEmailStat)
+      AND (@strCustCategory IS NULL OR t.[strCustCategory] = @strCustCategory)
+      AND (@strCountryCode IS NULL OR t.[strCountryCode] = @strCountryCode)
+      AND (@strTenderType IS NULL OR t.[strTenderType] = @strTenderType)
+      AND (@decTradeDiscPerc IS NULL OR t.[decTradeDiscPerc] = @decTradeDiscPerc)
+      AND (@decCreditLimitOverride IS NULL OR t.[decCreditLimitOverride] = @decCreditLimitOverride)
+      AND (@intPartialBackorders IS NULL OR t.[intPartialBackorders] = @intPartialBackorders)
+      AND (@bitWithholdTax IS NULL OR t.[bitWithholdTax] = @bitWithholdTax)
+      AND (@strWithholdTaxCode IS NULL OR t.[strWithholdTaxCode] = @strWithholdTaxCode)
+      AND (@strINVFormDocName IS NULL OR t.[strINVFormDocName] = @strINVFormDocName)
+      AND (@strORDFormDocName IS NULL OR t.[strORDFormDocName] = @strORDFormDocName)
+      AND (@bitMatrixType IS NULL OR t.[bitMatrixType] = @bitMatrixType)
+      AND (@strMatrixType IS NULL OR t.[strMatrixType] = @strMatrixType)
+      AND (@strParentCust IS NULL OR t.[strParentCust] = @strParentCust)
+      AND (@strValueBased IS NULL OR t.[strValueBased] = @strValueBased)
+      AND (@bitInvWorkflowNew IS NULL OR t.[bitInvWorkflowNew] = @bitInvWorkflowNew)
+      AND (@bitInvWorkflowDA IS NULL OR t.[bitInvWorkflowDA] = @bitInvWorkflowDA)
+      AND (@bitInvWorkflowSO IS NULL OR t.[bitInvWorkflowSO] = @bitInvWorkflowSO)
+      AND (@strWebsite IS NULL OR t.[strWebsite] = @strWebsite)
+      AND (@strRSTTerminalSync IS NULL OR t.[strRSTTerminalSync] = @strRSTTerminalSync)
+      AND (@strContact2 IS NULL OR t.[strContact2] = @strContact2)
+      AND (@strSuburb IS NULL OR t.[strSuburb] = @strSuburb)
+      AND (@strEmailOso IS NULL OR t.[strEmailOso] = @strEmailOso)
+      AND (@intNAPrintMethod IS NULL OR t.[intNAPrintMethod] = @intNAPrintMethod)
+      AND (@strDelMethodCode IS NULL OR t.[strDelMethodCode] = @strDelMethodCode)
+      AND (@dteUpdated IS NULL OR t.[dteUpdated] = @dteUpdated)
+      AND (@dteSince IS NULL OR t.[dteSince] = @dteSince)
+      AND (@uID IS NULL OR t.[uID] = @uID)
+      AND (@dteCreditLimitExpiryDate IS NULL OR t.[dteCreditLimitExpiryDate] = @dteCreditLimitExpiryDate)
+      AND (@blnBPToolsMode = 1
+           OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = t.[strCustCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = t.[strCustCategory] AND s.[strUserName] = @strUserName))
+    ORDER BY t.[strCustName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvAsmDocDTBin_Save]
+    @SQlngId bigint = NULL,
+    @strAsmDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblInvAsmDocDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblInvAsmDocDTBin] SET [strAsmDocID] = @strAsmDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblInvAsmDocDTBin] ([strAsmDocID], [intLineNo], [lngBinId], [decQty])
+        VALUES (@strAsmDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvAsmDocDTBin_List]
+    @SQstrDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strAsmDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblInvAsmDocDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strAsmDocID] = @SQstrDocID AND (@SQintLineNo IS NULL OR d.[intLineNo] = @SQintLineNo)
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvAsmDocDTBin_Delete]
+    @SQstrAsmDocID nvarchar(100) = NULL
+AS
+BEGIN
+    DELETE FROM [dbo].[tblInvAsmDocDTBin] WHERE [strAsmDocID] = @SQstrAsmDocID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvIssReqDocDTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrInvIssReqDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblInvIssReqDocDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblInvIssReqDocDTBin] SET [strInvIssReqDocID] = @SQstrInvIssReqDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblInvIssReqDocDTBin] ([strInvIssReqDocID], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrInvIssReqDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvIssReqDTBin_List]
+    @SQstrInvIssReqDocID nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strInvIssReqDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblInvIssReqDocDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strInvIssReqDocID] = @SQstrInvIssReqDocID
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvRepackDocDTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrRepackDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblInvRepackDocDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblInvRepackDocDTBin] SET [strRepackDocID] = @SQstrRepackDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblInvRepackDocDTBin] ([strRepackDocID], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrRepackDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvRepackDocDTBin_Delete]
+    @SQstrRepackDocID nvarchar(100) = NULL
+AS
+BEGIN
+    DELETE FROM [dbo].[tblInvRepackDocDTBin] WHERE [strRepackDocID] = @SQstrRepackDocID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvoiceDocBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrInvDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblInvoiceDocDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblInvoiceDocDTBin] SET [strInvDocID] = @SQstrInvDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblInvoiceDocDTBin] ([strInvDocID], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrInvDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvoiceDocDTBin_List]
+    @SQstrDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strInvDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblInvoiceDocDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strInvDocID] = @SQstrDocID AND (@SQintLineNo IS NULL OR d.[intLineNo] = @SQintLineNo)
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvoiceDocPDTBin_List]
+    @SQstrInvPDocID nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strInvPDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblInvoiceDocPDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strInvPDocID] = @SQstrInvPDocID
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prManCloseJobBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrOrdPGDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblManCloseJobBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblManCloseJobBin] SET [strInvDocId] = @SQstrOrdPGDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblManCloseJobBin] ([strInvDocId], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrOrdPGDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prManCloseJobBin_List]
+    @SQstrInvDocId nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strInvDocId], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblManCloseJobBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strInvDocId] = @SQstrInvDocId
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prManWIPCompInvBin_Save]
+    @SQlngId bigint = NULL,
+    @strWIPDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblManWIPCompInvBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblManWIPCompInvBin] SET [strWIPDocId] = @strWIPDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblManWIPCompInvBin] ([strWIPDocId], [intLineNo], [lngBinId], [decQty])
+        VALUES (@strWIPDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prManWIPBin_List]
+    @SQstrInvDocId nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strWIPDocId], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblManWIPCompInvBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strWIPDocId] = @SQstrInvDocId
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prOrderDocDADTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrOrdDADocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblOrderDocDADTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblOrderDocDADTBin] SET [strOrdDADocID] = @SQstrOrdDADocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblOrderDocDADTBin] ([strOrdDADocID], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrOrdDADocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prOrderDocDADTBin_List]
+    @SQstrOrdDADocID nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strOrdDADocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblOrderDocDADTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strOrdDADocID] = @SQstrOrdDADocID
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prOrderDocPGDTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrOrdPGDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblOrderDocPGDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblOrderDocPGDTBin] SET [strOrdPGDocID] = @SQstrOrdPGDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblOrderDocPGDTBin] ([strOrdPGDocID], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrOrdPGDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prOrderDocPGDTBin_List]
+    @SQstrOrdPGDocID nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strOrdPGDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblOrderDocPGDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strOrdPGDocID] = @SQstrOrdPGDocID
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prPickTicketsDTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrPkTkDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL,
+    @SQbitPickingBin bit = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblPickTicketsDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblPickTicketsDTBin] SET [strPkTkDocID] = @SQstrPkTkDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0), [bitPickingBin] = ISNULL(@SQbitPickingBin, [bitPickingBin])
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblPickTicketsDTBin] ([strPkTkDocID], [intLineNo], [lngBinId], [decQty], [bitPickingBin])
+        VALUES (@SQstrPkTkDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0), ISNULL(@SQbitPickingBin, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prPickTicketsDTBin_List]
+    @SQstrPkTkDocID nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strPkTkDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[bitPickingBin], 0) AS [bitPickingBin]
+    FROM [dbo].[tblPickTicketsDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strPkTkDocID] = @SQstrPkTkDocID
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prPickTicketsDTBin_Delete]
+    @SQstrPkTkDocID nvarchar(100) = NULL
+AS
+BEGIN
+    DELETE FROM [dbo].[tblPickTicketsDTBin] WHERE [strPkTkDocID] = @SQstrPkTkDocID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prPurchaseREDTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrREName nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblPurchaseREDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblPurchaseREDTBin] SET [strREName] = @SQstrREName, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblPurchaseREDTBin] ([strREName], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrREName, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prPurchaseREDTBin_List]
+    @SQstrDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strREName], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblPurchaseREDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strREName] = @SQstrDocID AND (@SQintLineNo IS NULL OR d.[intLineNo] = @SQintLineNo)
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prSalesREDTBin_Save]
+    @SQlngId bigint = NULL,
+    @SQstrREName nvarchar(100) = NULL,
+    @SQintLineNo int = NULL,
+    @SQlngBinId bigint = NULL,
+    @SQdecQty decimal(19,4) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblSalesREDTBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblSalesREDTBin] SET [strREName] = @SQstrREName, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblSalesREDTBin] ([strREName], [intLineNo], [lngBinId], [decQty])
+        VALUES (@SQstrREName, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
+END
+GO
+
+CREATE PROCEDURE [dbo].[prSalesREDTBin_List]
+    @SQstrDocID nvarchar(100) = NULL,
+    @SQintLineNo int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngId], d.[strREName], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    FROM [dbo].[tblSalesREDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    WHERE d.[strREName] = @SQstrDocID AND (@SQintLineNo IS NULL OR d.[intLineNo] = @SQintLineNo)
+    ORDER BY d.[intLineNo], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_All]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intSegmentSetupId], [intSegmentId], [strCode], [strDescription], ISNULL([bitIsPrimary], 0) AS [bitIsPrimary], [intAccType], [intAccClass], [intGroupCode] FROM [dbo].[tblGLSegmentSetup] ORDER BY [intSegmentId], [strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGLSegmentSetup_SelectAll_WHSegmentId]
+    @SQintSegmentId int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intSegmentSetupId], [intSegmentId], [strCode], [strDescription], ISNULL([bitIsPrimary], 0) AS [bitIsPrimary], [intAccType], [intAccClass], [intGroupCode] FROM [dbo].[tblGLSegmentSetup] WHERE [intSegmentId] = @SQintSegmentId ORDER BY [strCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[DeletetblGLSegmentSetup]
+    @intSegmentId int
+AS
+BEGIN
+    DELETE FROM [dbo].[tblGLSegmentSetup] WHERE [intSegmentId] = @intSegmentId;
+END
+GO
+
+-- A location's bins go with the location, and the items' rows for those bins with them.
+CREATE PROCEDURE [dbo].[prInvLocationBin_DeleteByLocation]
+    @SQstrLocName nvarchar(255)
+AS
+BEGIN
+    DELETE FROM [dbo].[tblInvExtBin] WHERE [strLocName] = @SQstrLocName;
+    DELETE FROM [dbo].[tblInvLocBinSec] WHERE [strLocName] = @SQstrLocName;
+    DELETE FROM [dbo].[tblInvLocBin] WHERE [strLocName] = @SQstrLocName;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prtblContractType_Save]
+    @SQlngId bigint = NULL,
+    @SQstrContractType nvarchar(100) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblContractType] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblContractType] SET [strContractType] = @SQstrContractType WHERE [lngId] = @SQlngId;
+    ELSE
+        INSERT INTO [dbo].[tblContractType] ([strContractType]) VALUES (@SQstrContractType);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prtblContractType_Delete]
+    @SQlngId bigint
+AS
+BEGIN
+    DELETE FROM [dbo].[tblContractType] WHERE [lngId] = @SQlngId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prOptContractType_List]
+    @SQstrSearchText nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngId], [strContractType] FROM [dbo].[tblContractType]
+    WHERE @SQstrSearchText IS NULL OR @SQstrSearchText = '' OR [strContractType] LIKE '%' + @SQstrSearchText + '%'
+    ORDER BY [strContractType];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillType_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngID], [strContBillType], [strContBillTypeDesc], ISNULL([bitInactive], 0) AS [bitInactive], [intChargeonFreq], [intChargeonFreqType], [intChargeonDay], [dteSystemDate], [dteActivateFrom], [dteTerminateOn], ISNULL([bitChargeImmediate], 0) AS [bitChargeImmediate], ISNULL([bitLimitOccourance], 0) AS [bitLimitOccourance], [intLimitOccouranceTimes] FROM [dbo].[tblContractBillTypes] ORDER BY [strContBillType];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractTypes_Search]
+    @lngID bigint = NULL,
+    @strContBillType nvarchar(100) = NULL,
+    @strContBillTypeDesc nvarchar(255) = NULL,
+    @bitInactive bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngID], [strContBillType], [strContBillTypeDesc], ISNULL([bitInactive], 0) AS [bitInactive], [intChargeonFreq], [intChargeonFreqType], [intChargeonDay], [dteSystemDate], [dteActivateFrom], [dteTerminateOn], ISNULL([bitChargeImmediate], 0) AS [bitChargeImmediate], ISNULL([bitLimitOccourance], 0) AS [bitLimitOccourance], [intLimitOccouranceTimes] FROM [dbo].[tblContractBillTypes]
+    WHERE (@lngID IS NULL OR [lngID] = @lngID)
+      AND (@strContBillType IS NULL OR [strContBillType] = @strContBillType)
+      AND (@strContBillTypeDesc IS NULL OR [strContBillTypeDesc] LIKE '%' + @strContBillTypeDesc + '%')
+      AND (@bitInactive IS NULL OR ISNULL([bitInactive], 0) = @bitInactive)
+    ORDER BY [strContBillType];
+END
+GO
+
 CREATE PROCEDURE [dbo].[prNonDisposedAssetsDepreciationHistory_Search]
     @lngID bigint = NULL,
     @strAssetCode nvarchar(100) = NULL,
@@ -6946,6 +13335,928 @@ BEGIN
       AND (@decOtherValue5 IS NULL OR t.[decOtherValue5] = @decOtherValue5)
       AND NOT EXISTS (SELECT 1 FROM [dbo].[tblAssets] a WHERE a.[strAssetCode] = t.[strAssetCode] AND a.[dteDisposalDate] IS NOT NULL)
     ORDER BY t.[lngID];
+END
+GO
+
+-- The report forms' set-up: last journal dates (this year, last year, history), history years,
+-- currencies, one history year's dates, a currency's latest rate, the report labels.
+CREATE PROCEDURE [dbo].[SPRptBusinessLogicOnLoaded_1]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT (SELECT MAX([dteJournalDate]) FROM [dbo].[tblJournal]) AS [dteMaxJourDate],
+           (SELECT MAX([dteJournalDate]) FROM [dbo].[tblJournalLY]) AS [dteMaxJourDateLY],
+           (SELECT MAX([dteJournalDate]) FROM [dbo].[tblJournalHist]) AS [dteMaxJourDateHist];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBusinessLogicOnLoaded_2]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intFiscalYr] FROM [dbo].[tblAcctHist] ORDER BY [intFiscalYr] DESC;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBusinessLoadCurrencies_6]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strCurrency], [strCurrName], [bitHome] FROM [dbo].[tblCurrency] ORDER BY [strCurrName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBusinessLogicHistoryYear_4]
+    @SQintFiscalYr int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [uidYearID], [dteYearStart], [dteYearEnd] FROM [dbo].[tblAcctHist] WHERE [intFiscalYr] = @SQintFiscalYr;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBusinessLogicCurrency_5]
+    @SQCurrCode nvarchar(10)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP 1 [decRate] FROM [dbo].[tblCurrencyExc] WHERE [strCurrency] = @SQCurrCode ORDER BY [dteDate] DESC;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFetchNamingConvention]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strRptProfitLossAfterTaxLabel] AS [strRptProfitAfterTaxLabel], [strRptProfitLossBeforeTaxLabel] AS [strRptProfitBeforeTaxLabel],
+           [strRptGrossProfitLabel], [strRptOperatingProfitLabel]
+    FROM [dbo].[tblCoOptsN];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prUsers_Search]
+    @SQstrSearchText nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strUserName], [strName] FROM [dbo].[tblUsers]
+    WHERE @SQstrSearchText IS NULL OR @SQstrSearchText = '' OR [strUserName] LIKE '%' + @SQstrSearchText + '%' OR [strName] LIKE '%' + @SQstrSearchText + '%'
+    ORDER BY [strUserName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvLocationBin_Search]
+    @SQstrLocationName nvarchar(100) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngId], [strLocName], [strBinCode], [strDescription], [decCapacity], [strCapacityUnit],
+        ISNULL([bitPickingBin], 0) AS [bitPickingBin], ISNULL([bitReceivingBin], 0) AS [bitReceivingBin], ISNULL([bitProductionBin], 0) AS [bitProductionBin],
+        ISNULL([bitStockingBin], 0) AS [bitStockingBin], ISNULL([bitInactive], 0) AS [bitInactive]
+    FROM [dbo].[tblInvLocBin]
+    WHERE (@SQstrLocationName IS NULL OR @SQstrLocationName = '' OR [strLocName] = @SQstrLocationName)
+      AND (@SQBinCode IS NULL OR @SQBinCode = '' OR [strBinCode] = @SQBinCode)
+      AND (@SQSearchText IS NULL OR @SQSearchText = '' OR [strBinCode] LIKE '%' + @SQSearchText + '%' OR [strDescription] LIKE '%' + @SQSearchText + '%')
+    ORDER BY [strLocName], [strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvBin_Search]
+    @SQstrLocationName nvarchar(100) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQstrPartNumber nvarchar(50) = NULL,
+    @SQUserName nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL,
+    @SQbitDefault bit = NULL,
+    @SQbitAllowed bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[strPartNumber], e.[strLocName], e.[lngBinId], b.[strBinCode], b.[strDescription],
+        ISNULL(e.[decAvail], 0) AS [decAvail], ISNULL(e.[decAlloc], 0) AS [decAlloc], ISNULL(e.[decOnHand], 0) AS [decOnHand], ISNULL(e.[decMaximumQty], 0) AS [decMaximumQty],
+        ISNULL(e.[bitAllowed], 0) AS [bitAllowed], ISNULL(e.[bitDefault], 0) AS [bitDefault],
+        CAST(CASE WHEN NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode])
+                    OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode] AND s.[strUserName] = @SQUserName)
+                  THEN 1 ELSE 0 END AS bit) AS [IsAllowEditing],
+        ISNULL(i.[intType], 0) AS [intItemType], ISNULL(b.[bitPickingBin], 0) AS [IsPickingBin], ISNULL(b.[bitStockingBin], 0) AS [bitStockingBin]
+    FROM [dbo].[tblInvExtBin] e
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = e.[lngBinId]
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = e.[strPartNumber]
+    WHERE (@SQstrLocationName IS NULL OR @SQstrLocationName = '' OR e.[strLocName] = @SQstrLocationName)
+      AND (@SQBinCode IS NULL OR @SQBinCode = '' OR b.[strBinCode] = @SQBinCode)
+      AND (@SQstrPartNumber IS NULL OR @SQstrPartNumber = '' OR e.[strPartNumber] = @SQstrPartNumber)
+      AND (@SQSearchText IS NULL OR @SQSearchText = '' OR b.[strBinCode] LIKE '%' + @SQSearchText + '%' OR b.[strDescription] LIKE '%' + @SQSearchText + '%')
+      AND (ISNULL(@SQbitDefault, 0) = 0 OR e.[bitDefault] = 1)
+      AND (ISNULL(@SQbitAllowed, 0) = 0 OR e.[bitAllowed] = 1)
+      AND ISNULL(b.[bitInactive], 0) = 0
+    ORDER BY e.[strPartNumber], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvBinReceiving_Search]
+    @SQstrLocationName nvarchar(100) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQstrPartNumber nvarchar(50) = NULL,
+    @SQUserName nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL,
+    @SQbitDefault bit = NULL,
+    @SQbitAllowed bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[strPartNumber], e.[strLocName], e.[lngBinId], b.[strBinCode], b.[strDescription],
+        ISNULL(e.[decAvail], 0) AS [decAvail], ISNULL(e.[decAlloc], 0) AS [decAlloc], ISNULL(e.[decOnHand], 0) AS [decOnHand], ISNULL(e.[decMaximumQty], 0) AS [decMaximumQty],
+        ISNULL(e.[bitAllowed], 0) AS [bitAllowed], ISNULL(e.[bitDefault], 0) AS [bitDefault],
+        CAST(CASE WHEN NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode])
+                    OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode] AND s.[strUserName] = @SQUserName)
+                  THEN 1 ELSE 0 END AS bit) AS [IsAllowEditing],
+        ISNULL(i.[intType], 0) AS [intItemType], ISNULL(b.[bitReceivingBin], 0) AS [bitReceivingBin], ISNULL(b.[bitStockingBin], 0) AS [bitStockingBin]
+    FROM [dbo].[tblInvExtBin] e
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = e.[lngBinId]
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = e.[strPartNumber]
+    WHERE (@SQstrLocationName IS NULL OR @SQstrLocationName = '' OR e.[strLocName] = @SQstrLocationName)
+      AND (@SQBinCode IS NULL OR @SQBinCode = '' OR b.[strBinCode] = @SQBinCode)
+      AND (@SQstrPartNumber IS NULL OR @SQstrPartNumber = '' OR e.[strPartNumber] = @SQstrPartNumber)
+      AND (@SQSearchText IS NULL OR @SQSearchText = '' OR b.[strBinCode] LIKE '%' + @SQSearchText + '%' OR b.[strDescription] LIKE '%' + @SQSearchText + '%')
+      AND (ISNULL(@SQbitDefault, 0) = 0 OR e.[bitDefault] = 1)
+      AND (ISNULL(@SQbitAllowed, 0) = 0 OR e.[bitAllowed] = 1)
+      AND ISNULL(b.[bitInactive], 0) = 0
+    ORDER BY e.[strPartNumber], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvBinProduction_Search]
+    @SQstrLocationName nvarchar(100) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQstrPartNumber nvarchar(50) = NULL,
+    @SQUserName nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL,
+    @SQbitDefault bit = NULL,
+    @SQbitAllowed bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[strPartNumber], e.[strLocName], e.[lngBinId], b.[strBinCode], b.[strDescription],
+        ISNULL(e.[decAvail], 0) AS [decAvail], ISNULL(e.[decAlloc], 0) AS [decAlloc], ISNULL(e.[decOnHand], 0) AS [decOnHand], ISNULL(e.[decMaximumQty], 0) AS [decMaximumQty],
+        ISNULL(e.[bitAllowed], 0) AS [bitAllowed], ISNULL(e.[bitDefault], 0) AS [bitDefault],
+        CAST(CASE WHEN NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode])
+                    OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode] AND s.[strUserName] = @SQUserName)
+                  THEN 1 ELSE 0 END AS bit) AS [IsAllowEditing],
+        ISNULL(i.[intType], 0) AS [intItemType], ISNULL(b.[bitProductionBin], 0) AS [bitProductionBin], ISNULL(b.[bitStockingBin], 0) AS [bitStockingBin]
+    FROM [dbo].[tblInvExtBin] e
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = e.[lngBinId]
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = e.[strPartNumber]
+    WHERE (@SQstrLocationName IS NULL OR @SQstrLocationName = '' OR e.[strLocName] = @SQstrLocationName)
+      AND (@SQBinCode IS NULL OR @SQBinCode = '' OR b.[strBinCode] = @SQBinCode)
+      AND (@SQstrPartNumber IS NULL OR @SQstrPartNumber = '' OR e.[strPartNumber] = @SQstrPartNumber)
+      AND (@SQSearchText IS NULL OR @SQSearchText = '' OR b.[strBinCode] LIKE '%' + @SQSearchText + '%' OR b.[strDescription] LIKE '%' + @SQSearchText + '%')
+      AND (ISNULL(@SQbitDefault, 0) = 0 OR e.[bitDefault] = 1)
+      AND (ISNULL(@SQbitAllowed, 0) = 0 OR e.[bitAllowed] = 1)
+      AND ISNULL(b.[bitInactive], 0) = 0
+    ORDER BY e.[strPartNumber], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvAllBin_Search]
+    @SQstrLocationName nvarchar(100) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQstrPartNumber nvarchar(50) = NULL,
+    @SQUserName nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL,
+    @SQbitDefault bit = NULL,
+    @SQbitAllowed bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[strPartNumber], e.[strLocName], e.[lngBinId], b.[strBinCode], b.[strDescription],
+        ISNULL(e.[decAvail], 0) AS [decAvail], ISNULL(e.[decAlloc], 0) AS [decAlloc], ISNULL(e.[decOnHand], 0) AS [decOnHand], ISNULL(e.[decMaximumQty], 0) AS [decMaximumQty],
+        ISNULL(e.[bitAllowed], 0) AS [bitAllowed], ISNULL(e.[bitDefault], 0) AS [bitDefault],
+        CAST(CASE WHEN NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode])
+                    OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode] AND s.[strUserName] = @SQUserName)
+                  THEN 1 ELSE 0 END AS bit) AS [IsAllowEditing],
+        ISNULL(i.[intType], 0) AS [intItemType], ISNULL(b.[bitStockingBin], 0) AS [bitStockingBin]
+    FROM [dbo].[tblInvExtBin] e
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = e.[lngBinId]
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = e.[strPartNumber]
+    WHERE (@SQstrLocationName IS NULL OR @SQstrLocationName = '' OR e.[strLocName] = @SQstrLocationName)
+      AND (@SQBinCode IS NULL OR @SQBinCode = '' OR b.[strBinCode] = @SQBinCode)
+      AND (@SQstrPartNumber IS NULL OR @SQstrPartNumber = '' OR e.[strPartNumber] = @SQstrPartNumber)
+      AND (@SQSearchText IS NULL OR @SQSearchText = '' OR b.[strBinCode] LIKE '%' + @SQSearchText + '%' OR b.[strDescription] LIKE '%' + @SQSearchText + '%')
+      AND (ISNULL(@SQbitDefault, 0) = 0 OR e.[bitDefault] = 1)
+      AND (ISNULL(@SQbitAllowed, 0) = 0 OR e.[bitAllowed] = 1)
+      AND ISNULL(b.[bitInactive], 0) = 0
+    ORDER BY e.[strPartNumber], b.[strBinCode];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvBin_Search_Location]
+    @SQstrLocationName nvarchar(100) = NULL,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQstrPartNumber nvarchar(50) = NULL,
+    @SQUserName nvarchar(100) = NULL,
+    @SQSearchText nvarchar(255) = NULL,
+    @SQbitDefault bit = NULL,
+    @SQbitAllowed bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[strPartNumber], e.[strLocName], e.[lngBinId], b.[strBinCode], b.[strDescription],
+        ISNULL(e.[decAvail], 0) AS [decAvail], ISNULL(e.[decAlloc], 0) AS [decAlloc], ISNULL(e.[decOnHand], 0) AS [decOnHand], ISNULL(e.[decMaximumQty], 0) AS [decMaximumQty],
+        ISNULL(e.[bitAllowed], 0) AS [bitAllowed], ISNULL(e.[bitDefault], 0) AS [bitDefault],
+        CAST(CASE WHEN NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode])
+                    OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode] AND s.[strUserName] = @SQUserName)
+                  THEN 1 ELSE 0 END AS bit) AS [IsAllowEditing],
+        ISNULL(i.[intType], 0) AS [intItemType], ISNULL(b.[bitPickingBin], 0) AS [IsPickingBin], ISNULL(b.[bitStockingBin], 0) AS [bitStockingBin]
+    FROM [dbo].[tblInvExtBin] e
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = e.[lngBinId]
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = e.[strPartNumber]
+    WHERE (@SQstrLocationName IS NULL OR @SQstrLocationName = '' OR e.[strLocName] = @SQstrLocationName)
+      AND (@SQBinCode IS NULL OR @SQBinCode = '' OR b.[strBinCode] = @SQBinCode)
+      AND (@SQstrPartNumber IS NULL OR @SQstrPartNumber = '' OR e.[strPartNumber] = @SQstrPartNumber)
+      AND (@SQSearchText IS NULL OR @SQSearchText = '' OR b.[strBinCode] LIKE '%' + @SQSearchText + '%' OR b.[strDescription] LIKE '%' + @SQSearchText + '%')
+      AND (ISNULL(@SQbitDefault, 0) = 0 OR e.[bitDefault] = 1)
+      AND (ISNULL(@SQbitAllowed, 0) = 0 OR e.[bitAllowed] = 1)
+      AND ISNULL(b.[bitInactive], 0) = 0
+    ORDER BY e.[strPartNumber], b.[strBinCode];
+END
+GO
+
+-- The items with their stock figures summed over the locations in @Locations (a comma list;
+-- empty for all locations).
+CREATE FUNCTION [dbo].[fnTblInvLocations] (@Locations nvarchar(max))
+RETURNS TABLE
+AS
+RETURN
+    SELECT i.[strPartNumber],
+        i.[strDesc],
+        i.[intType],
+        i.[strCategory],
+        i.[strAcctSet],
+        i.[intExpAcct],
+        i.[decCostOnPO],
+        i.[bitUseLPPOnPO],
+        i.[intReorderQty],
+        i.[strBuyUnit],
+        i.[strStockUnit],
+        i.[decBuyToStock],
+        i.[bitAllowPriceChg],
+        i.[dteDateLastSale],
+        i.[dteLastPurchase],
+        i.[decLastPPUnit],
+        i.[dteLastUpdated],
+        i.[bitUseBOM],
+        i.[intBOMQty],
+        i.[strAddInfo],
+        i.[bitInactive],
+        ISNULL((SELECT SUM(x.[decAvail]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumAvail],
+        ISNULL((SELECT SUM(x.[decAlloc]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumAlloc],
+        ISNULL((SELECT SUM(x.[decOnHand]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumOnHand],
+        ISNULL((SELECT SUM(x.[decValue]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumValue],
+        ISNULL((SELECT SUM(x.[decOnOrder]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumOnOrder],
+        ISNULL((SELECT SUM(x.[decOpenQty]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumOpenQty],
+        ISNULL((SELECT SUM(x.[decOpenValue]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumOpenValue],
+        i.[decSumValYearStart],
+        i.[decSumQtyYearStart],
+        i.[decSumAmtSoldYTD],
+        i.[decSumAmtSoldLY],
+        i.[decSumQtySoldYTD],
+        i.[decSumQtySoldLY],
+        i.[decSumCOGSYTD],
+        i.[decSumCOGSLY],
+        i.[intSumNumTransYTD],
+        i.[intSumNumTransLY],
+        i.[bitAutoBuild],
+        i.[strField1],
+        i.[strField2],
+        i.[strField3],
+        i.[strField4],
+        i.[strField5],
+        i.[strField6],
+        i.[strBarCode],
+        i.[decStandardCost],
+        i.[strBinLoc],
+        i.[bitItemNumConvUsed],
+        i.[strSellUnit],
+        i.[strSellStockUnit],
+        i.[decSellFromStock],
+        i.[strItemSegment1],
+        i.[strItemSegment2],
+        i.[strItemSegment3],
+        i.[strItemSegment4],
+        i.[strInvNumConv],
+        i.[bitInvSerialType],
+        i.[strInvSerialType],
+        i.[decRepairCharge],
+        i.[strBarCode2],
+        i.[bitVoucherEnabled],
+        i.[strVoucherCode],
+        i.[decDefSaleQty],
+        i.[strExtendedDesc],
+        i.[bitInvExtDescOnSI],
+        i.[bitInvExtDescOnSO],
+        i.[bitInvExtDescOnSQ],
+        i.[bitInvExtDescOnSFHQ],
+        i.[bitInvExtDescOnCR],
+        i.[bitInvExtDescOnPI],
+        i.[bitInvExtDescOnPO],
+        i.[bitInvExtDescOnPQ],
+        i.[bitWebstoreItem],
+        i.[blnService],
+        i.[blnInactive],
+        i.[intGLAsset],
+        i.[intGLRevenue],
+        i.[intGLExpCOGS],
+        i.[intGLVariance],
+        i.[decMinMarginPerc],
+        i.[bitUseMinMarginPerc],
+        i.[intAlertOnMinMarginPerc],
+        i.[bitAllowHyphens],
+        i.[bitSeg1Enabled],
+        i.[bitSeg1Checked],
+        i.[strSeg1Name],
+        i.[intSeg1Attribute],
+        i.[intSeg1Places],
+        i.[bitSeg2Enabled],
+        i.[bitSeg2Checked],
+        i.[strSeg2Name],
+        i.[intSeg2Attribute],
+        i.[intSeg2Places],
+        i.[bitSeg3Enabled],
+        i.[bitSeg3Checked],
+        i.[strSeg3Name],
+        i.[intSeg3Attribute],
+        i.[intSeg3Places],
+        i.[bitSeg4Enabled],
+        i.[bitSeg4Checked],
+        i.[strSeg4Name],
+        i.[intSeg4Attribute],
+        i.[intSeg4Places],
+        i.[bitDefault],
+        i.[bitMethod],
+        i.[intMin],
+        i.[intMax],
+        i.[intFormat],
+        i.[bitPrintInv],
+        i.[bitTrackExpiryDate],
+        i.[intExpiryDateAuthGRV],
+        i.[intExpiryDateAuthPI],
+        i.[intExpiryDateAuthDN],
+        i.[intExpiryDateAuthSI],
+        i.[intExpiryDateAuthCN],
+        i.[intExpiryDateAuthAD],
+        i.[intExpiryDateAuthAS],
+        i.[intExpiryDateAuthTR],
+        i.[bitBCBreakdown],
+        i.[strBCFlag],
+        i.[bitBC1Enabled],
+        i.[strBC1Type],
+        i.[intBC1StartPos],
+        i.[intBC1EndPos],
+        i.[bitBC2Enabled],
+        i.[strBC2Type],
+        i.[intBC2StartPos],
+        i.[intBC2EndPos],
+        i.[bitBC3Enabled],
+        i.[strBC3Type],
+        i.[intBC3StartPos],
+        i.[intBC3EndPos],
+        i.[bitBC4Enabled],
+        i.[strBC4Type],
+        i.[intBC4StartPos],
+        i.[intBC4EndPos],
+        i.[bitBC5Enabled],
+        i.[strBC5Type],
+        i.[intBC5StartPos],
+        i.[intBC5EndPos],
+        i.[strDescription],
+        i.[strWindow],
+        i.[strValue],
+        i.[decRetailValue],
+        i.[strVendorName],
+        i.[intDecimalQuantity],
+        i.[decMovingAvgCost],
+        i.[strSubCategory],
+        i.[strSubCategoryGroup],
+        i.[bitOtherCmp],
+        ISNULL((SELECT SUM(x.[decManuf]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber] AND (@Locations IS NULL OR @Locations = '' OR x.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@Locations, ',')))), 0) AS [decSumManuf],
+        i.[decTransferOrder],
+        i.[decGoodsInTransit],
+        i.[strUnitOfMeasure],
+        i.[strDimProCode],
+        i.[strRSTTerminalSync],
+        i.[decMass],
+        i.[decVolumetricWeight],
+        i.[decW],
+        i.[decH],
+        i.[decD],
+        i.[decCube],
+        i.[decFactor],
+        i.[bitPrintComp],
+        i.[dteWebStoreItemUpdated],
+        i.[bitPallet],
+        i.[strItemSegment],
+        i.[bitAutoBuildSameLoc],
+        i.[bitSumComp],
+        i.[strLocName],
+        i.[bitAllowAdjustKitCompOnDoc],
+        i.[bitDimProPurchases],
+        i.[decMinimumOrderQuantity],
+        i.[strHSCode],
+        i.[strHSDesc],
+        i.[decEconomicOrderQty],
+        i.[decLastManCost],
+        i.[decOrderLeadTime],
+        i.[decMinimumLevel],
+        i.[decMaxLevel],
+        i.[strVendName],
+        i.[bitDimProSales],
+        i.[strBOMNotes],
+        i.[strInvWCCode],
+        i.[decAmount],
+        i.[strWIPDocID],
+        i.[bitInvExtDescOnBRQ]
+    FROM [dbo].[tblInv] i
+GO
+
+-- The items with their stock figures summed over every location.
+CREATE FUNCTION [dbo].[fnTblInvForLocJoin] ()
+RETURNS TABLE
+AS
+RETURN
+    SELECT i.[strPartNumber],
+        i.[strDesc],
+        i.[intType],
+        i.[strCategory],
+        i.[strAcctSet],
+        i.[intExpAcct],
+        i.[decCostOnPO],
+        i.[bitUseLPPOnPO],
+        i.[intReorderQty],
+        i.[strBuyUnit],
+        i.[strStockUnit],
+        i.[decBuyToStock],
+        i.[bitAllowPriceChg],
+        i.[dteDateLastSale],
+        i.[dteLastPurchase],
+        i.[decLastPPUnit],
+        i.[dteLastUpdated],
+        i.[bitUseBOM],
+        i.[intBOMQty],
+        i.[strAddInfo],
+        i.[bitInactive],
+        ISNULL((SELECT SUM(x.[decAvail]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumAvail],
+        ISNULL((SELECT SUM(x.[decAlloc]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumAlloc],
+        ISNULL((SELECT SUM(x.[decOnHand]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOnHand],
+        ISNULL((SELECT SUM(x.[decValue]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumValue],
+        ISNULL((SELECT SUM(x.[decOnOrder]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOnOrder],
+        ISNULL((SELECT SUM(x.[decOpenQty]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOpenQty],
+        ISNULL((SELECT SUM(x.[decOpenValue]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOpenValue],
+        i.[decSumValYearStart],
+        i.[decSumQtyYearStart],
+        i.[decSumAmtSoldYTD],
+        i.[decSumAmtSoldLY],
+        i.[decSumQtySoldYTD],
+        i.[decSumQtySoldLY],
+        i.[decSumCOGSYTD],
+        i.[decSumCOGSLY],
+        i.[intSumNumTransYTD],
+        i.[intSumNumTransLY],
+        i.[bitAutoBuild],
+        i.[strField1],
+        i.[strField2],
+        i.[strField3],
+        i.[strField4],
+        i.[strField5],
+        i.[strField6],
+        i.[strBarCode],
+        i.[decStandardCost],
+        i.[strBinLoc],
+        i.[bitItemNumConvUsed],
+        i.[strSellUnit],
+        i.[strSellStockUnit],
+        i.[decSellFromStock],
+        i.[strItemSegment1],
+        i.[strItemSegment2],
+        i.[strItemSegment3],
+        i.[strItemSegment4],
+        i.[strInvNumConv],
+        i.[bitInvSerialType],
+        i.[strInvSerialType],
+        i.[decRepairCharge],
+        i.[strBarCode2],
+        i.[bitVoucherEnabled],
+        i.[strVoucherCode],
+        i.[decDefSaleQty],
+        i.[strExtendedDesc],
+        i.[bitInvExtDescOnSI],
+        i.[bitInvExtDescOnSO],
+        i.[bitInvExtDescOnSQ],
+        i.[bitInvExtDescOnSFHQ],
+        i.[bitInvExtDescOnCR],
+        i.[bitInvExtDescOnPI],
+        i.[bitInvExtDescOnPO],
+        i.[bitInvExtDescOnPQ],
+        i.[bitWebstoreItem],
+        i.[blnService],
+        i.[blnInactive],
+        i.[intGLAsset],
+        i.[intGLRevenue],
+        i.[intGLExpCOGS],
+        i.[intGLVariance],
+        i.[decMinMarginPerc],
+        i.[bitUseMinMarginPerc],
+        i.[intAlertOnMinMarginPerc],
+        i.[bitAllowHyphens],
+        i.[bitSeg1Enabled],
+        i.[bitSeg1Checked],
+        i.[strSeg1Name],
+        i.[intSeg1Attribute],
+        i.[intSeg1Places],
+        i.[bitSeg2Enabled],
+        i.[bitSeg2Checked],
+        i.[strSeg2Name],
+        i.[intSeg2Attribute],
+        i.[intSeg2Places],
+        i.[bitSeg3Enabled],
+        i.[bitSeg3Checked],
+        i.[strSeg3Name],
+        i.[intSeg3Attribute],
+        i.[intSeg3Places],
+        i.[bitSeg4Enabled],
+        i.[bitSeg4Checked],
+        i.[strSeg4Name],
+        i.[intSeg4Attribute],
+        i.[intSeg4Places],
+        i.[bitDefault],
+        i.[bitMethod],
+        i.[intMin],
+        i.[intMax],
+        i.[intFormat],
+        i.[bitPrintInv],
+        i.[bitTrackExpiryDate],
+        i.[intExpiryDateAuthGRV],
+        i.[intExpiryDateAuthPI],
+        i.[intExpiryDateAuthDN],
+        i.[intExpiryDateAuthSI],
+        i.[intExpiryDateAuthCN],
+        i.[intExpiryDateAuthAD],
+        i.[intExpiryDateAuthAS],
+        i.[intExpiryDateAuthTR],
+        i.[bitBCBreakdown],
+        i.[strBCFlag],
+        i.[bitBC1Enabled],
+        i.[strBC1Type],
+        i.[intBC1StartPos],
+        i.[intBC1EndPos],
+        i.[bitBC2Enabled],
+        i.[strBC2Type],
+        i.[intBC2StartPos],
+        i.[intBC2EndPos],
+        i.[bitBC3Enabled],
+        i.[strBC3Type],
+        i.[intBC3StartPos],
+        i.[intBC3EndPos],
+        i.[bitBC4Enabled],
+        i.[strBC4Type],
+        i.[intBC4StartPos],
+        i.[intBC4EndPos],
+        i.[bitBC5Enabled],
+        i.[strBC5Type],
+        i.[intBC5StartPos],
+        i.[intBC5EndPos],
+        i.[strDescription],
+        i.[strWindow],
+        i.[strValue],
+        i.[decRetailValue],
+        i.[strVendorName],
+        i.[intDecimalQuantity],
+        i.[decMovingAvgCost],
+        i.[strSubCategory],
+        i.[strSubCategoryGroup],
+        i.[bitOtherCmp],
+        ISNULL((SELECT SUM(x.[decManuf]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumManuf],
+        i.[decTransferOrder],
+        i.[decGoodsInTransit],
+        i.[strUnitOfMeasure],
+        i.[strDimProCode],
+        i.[strRSTTerminalSync],
+        i.[decMass],
+        i.[decVolumetricWeight],
+        i.[decW],
+        i.[decH],
+        i.[decD],
+        i.[decCube],
+        i.[decFactor],
+        i.[bitPrintComp],
+        i.[dteWebStoreItemUpdated],
+        i.[bitPallet],
+        i.[strItemSegment],
+        i.[bitAutoBuildSameLoc],
+        i.[bitSumComp],
+        i.[strLocName],
+        i.[bitAllowAdjustKitCompOnDoc],
+        i.[bitDimProPurchases],
+        i.[decMinimumOrderQuantity],
+        i.[strHSCode],
+        i.[strHSDesc],
+        i.[decEconomicOrderQty],
+        i.[decLastManCost],
+        i.[decOrderLeadTime],
+        i.[decMinimumLevel],
+        i.[decMaxLevel],
+        i.[strVendName],
+        i.[bitDimProSales],
+        i.[strBOMNotes],
+        i.[strInvWCCode],
+        i.[decAmount],
+        i.[strWIPDocID],
+        i.[bitInvExtDescOnBRQ]
+    FROM [dbo].[tblInv] i
+GO
+
+CREATE FUNCTION [dbo].[fnTblInvLocationsAll] ()
+RETURNS TABLE
+AS
+RETURN
+    SELECT i.[strPartNumber],
+        i.[strDesc],
+        i.[intType],
+        i.[strCategory],
+        i.[strAcctSet],
+        i.[intExpAcct],
+        i.[decCostOnPO],
+        i.[bitUseLPPOnPO],
+        i.[intReorderQty],
+        i.[strBuyUnit],
+        i.[strStockUnit],
+        i.[decBuyToStock],
+        i.[bitAllowPriceChg],
+        i.[dteDateLastSale],
+        i.[dteLastPurchase],
+        i.[decLastPPUnit],
+        i.[dteLastUpdated],
+        i.[bitUseBOM],
+        i.[intBOMQty],
+        i.[strAddInfo],
+        i.[bitInactive],
+        ISNULL((SELECT SUM(x.[decAvail]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumAvail],
+        ISNULL((SELECT SUM(x.[decAlloc]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumAlloc],
+        ISNULL((SELECT SUM(x.[decOnHand]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOnHand],
+        ISNULL((SELECT SUM(x.[decValue]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumValue],
+        ISNULL((SELECT SUM(x.[decOnOrder]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOnOrder],
+        ISNULL((SELECT SUM(x.[decOpenQty]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOpenQty],
+        ISNULL((SELECT SUM(x.[decOpenValue]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumOpenValue],
+        i.[decSumValYearStart],
+        i.[decSumQtyYearStart],
+        i.[decSumAmtSoldYTD],
+        i.[decSumAmtSoldLY],
+        i.[decSumQtySoldYTD],
+        i.[decSumQtySoldLY],
+        i.[decSumCOGSYTD],
+        i.[decSumCOGSLY],
+        i.[intSumNumTransYTD],
+        i.[intSumNumTransLY],
+        i.[bitAutoBuild],
+        i.[strField1],
+        i.[strField2],
+        i.[strField3],
+        i.[strField4],
+        i.[strField5],
+        i.[strField6],
+        i.[strBarCode],
+        i.[decStandardCost],
+        i.[strBinLoc],
+        i.[bitItemNumConvUsed],
+        i.[strSellUnit],
+        i.[strSellStockUnit],
+        i.[decSellFromStock],
+        i.[strItemSegment1],
+        i.[strItemSegment2],
+        i.[strItemSegment3],
+        i.[strItemSegment4],
+        i.[strInvNumConv],
+        i.[bitInvSerialType],
+        i.[strInvSerialType],
+        i.[decRepairCharge],
+        i.[strBarCode2],
+        i.[bitVoucherEnabled],
+        i.[strVoucherCode],
+        i.[decDefSaleQty],
+        i.[strExtendedDesc],
+        i.[bitInvExtDescOnSI],
+        i.[bitInvExtDescOnSO],
+        i.[bitInvExtDescOnSQ],
+        i.[bitInvExtDescOnSFHQ],
+        i.[bitInvExtDescOnCR],
+        i.[bitInvExtDescOnPI],
+        i.[bitInvExtDescOnPO],
+        i.[bitInvExtDescOnPQ],
+        i.[bitWebstoreItem],
+        i.[blnService],
+        i.[blnInactive],
+        i.[intGLAsset],
+        i.[intGLRevenue],
+        i.[intGLExpCOGS],
+        i.[intGLVariance],
+        i.[decMinMarginPerc],
+        i.[bitUseMinMarginPerc],
+        i.[intAlertOnMinMarginPerc],
+        i.[bitAllowHyphens],
+        i.[bitSeg1Enabled],
+        i.[bitSeg1Checked],
+        i.[strSeg1Name],
+        i.[intSeg1Attribute],
+        i.[intSeg1Places],
+        i.[bitSeg2Enabled],
+        i.[bitSeg2Checked],
+        i.[strSeg2Name],
+        i.[intSeg2Attribute],
+        i.[intSeg2Places],
+        i.[bitSeg3Enabled],
+        i.[bitSeg3Checked],
+        i.[strSeg3Name],
+        i.[intSeg3Attribute],
+        i.[intSeg3Places],
+        i.[bitSeg4Enabled],
+        i.[bitSeg4Checked],
+        i.[strSeg4Name],
+        i.[intSeg4Attribute],
+        i.[intSeg4Places],
+        i.[bitDefault],
+        i.[bitMethod],
+        i.[intMin],
+        i.[intMax],
+        i.[intFormat],
+        i.[bitPrintInv],
+        i.[bitTrackExpiryDate],
+        i.[intExpiryDateAuthGRV],
+        i.[intExpiryDateAuthPI],
+        i.[intExpiryDateAuthDN],
+        i.[intExpiryDateAuthSI],
+        i.[intExpiryDateAuthCN],
+        i.[intExpiryDateAuthAD],
+        i.[intExpiryDateAuthAS],
+        i.[intExpiryDateAuthTR],
+        i.[bitBCBreakdown],
+        i.[strBCFlag],
+        i.[bitBC1Enabled],
+        i.[strBC1Type],
+        i.[intBC1StartPos],
+        i.[intBC1EndPos],
+        i.[bitBC2Enabled],
+        i.[strBC2Type],
+        i.[intBC2StartPos],
+        i.[intBC2EndPos],
+        i.[bitBC3Enabled],
+        i.[strBC3Type],
+        i.[intBC3StartPos],
+        i.[intBC3EndPos],
+        i.[bitBC4Enabled],
+        i.[strBC4Type],
+        i.[intBC4StartPos],
+        i.[intBC4EndPos],
+        i.[bitBC5Enabled],
+        i.[strBC5Type],
+        i.[intBC5StartPos],
+        i.[intBC5EndPos],
+        i.[strDescription],
+        i.[strWindow],
+        i.[strValue],
+        i.[decRetailValue],
+        i.[strVendorName],
+        i.[intDecimalQuantity],
+        i.[decMovingAvgCost],
+        i.[strSubCategory],
+        i.[strSubCategoryGroup],
+        i.[bitOtherCmp],
+        ISNULL((SELECT SUM(x.[decManuf]) FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = i.[strPartNumber]), 0) AS [decSumManuf],
+        i.[decTransferOrder],
+        i.[decGoodsInTransit],
+        i.[strUnitOfMeasure],
+        i.[strDimProCode],
+        i.[strRSTTerminalSync],
+        i.[decMass],
+        i.[decVolumetricWeight],
+        i.[decW],
+        i.[decH],
+        i.[decD],
+        i.[decCube],
+        i.[decFactor],
+        i.[bitPrintComp],
+        i.[dteWebStoreItemUpdated],
+        i.[bitPallet],
+        i.[strItemSegment],
+        i.[bitAutoBuildSameLoc],
+        i.[bitSumComp],
+        i.[strLocName],
+        i.[bitAllowAdjustKitCompOnDoc],
+        i.[bitDimProPurchases],
+        i.[decMinimumOrderQuantity],
+        i.[strHSCode],
+        i.[strHSDesc],
+        i.[decEconomicOrderQty],
+        i.[decLastManCost],
+        i.[decOrderLeadTime],
+        i.[decMinimumLevel],
+        i.[decMaxLevel],
+        i.[strVendName],
+        i.[bitDimProSales],
+        i.[strBOMNotes],
+        i.[strInvWCCode],
+        i.[decAmount],
+        i.[strWIPDocID],
+        i.[bitInvExtDescOnBRQ]
+    FROM [dbo].[tblInv] i
+GO
+
+-- A bin can be deleted when no item holds stock in it and no document line names it.
+CREATE PROCEDURE [dbo].[prCheckBinForDelete]
+    @SQlngBinId bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT (SELECT COUNT(*) FROM [dbo].[tblInvExtBin] WHERE [lngBinId] = @SQlngBinId AND (ISNULL([decOnHand], 0) <> 0 OR ISNULL([decAlloc], 0) <> 0))
+          + (SELECT COUNT(*) FROM [dbo].[tblInvAsmDocDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblInvIssReqDocDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblInvRepackDocDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblInvoiceDocDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblInvoiceDocPDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblManCloseJobBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblManWIPCompInvBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblOrderDocDADTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblOrderDocPGDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblPickTicketsDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblPurchaseREDTBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblSalesREDTBin] WHERE [lngBinId] = @SQlngBinId);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetTotalBinQtyByLocation]
+    @SQstrLocName nvarchar(255)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT SUM(ISNULL([decAvail], 0)) AS [decAvail], SUM(ISNULL([decAlloc], 0)) AS [decAlloc], SUM(ISNULL([decOnHand], 0)) AS [decOnHand]
+    FROM [dbo].[tblInvExtBin] WHERE [strLocName] = @SQstrLocName;
+END
+GO
+
+CREATE PROCEDURE [dbo].[RemovePickingBinFlag]
+    @SQLocName nvarchar(255)
+AS
+BEGIN
+    UPDATE [dbo].[tblInvLocBin] SET [bitPickingBin] = 0 WHERE [strLocName] = @SQLocName;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prUpdateLocationNameToInvBinTables]
+    @SQstrOldLocationName nvarchar(255),
+    @SQstrNewLocationName nvarchar(255)
+AS
+BEGIN
+    UPDATE [dbo].[tblInvLocBin] SET [strLocName] = @SQstrNewLocationName WHERE [strLocName] = @SQstrOldLocationName;
+    UPDATE [dbo].[tblInvExtBin] SET [strLocName] = @SQstrNewLocationName WHERE [strLocName] = @SQstrOldLocationName;
+    UPDATE [dbo].[tblInvLocBinSec] SET [strLocName] = @SQstrNewLocationName WHERE [strLocName] = @SQstrOldLocationName;
+END
+GO
+
+-- Gives an item a row for every bin of the location it has none for yet.
+CREATE PROCEDURE [dbo].[prSaveInvExtBin_ByItemByLocation]
+    @SQstrPartNumber nvarchar(50),
+    @SQstrLocName nvarchar(255)
+AS
+BEGIN
+    INSERT INTO [dbo].[tblInvExtBin] ([strPartNumber], [strLocName], [lngBinId], [decAvail], [decAlloc], [decOnHand], [decMaximumQty], [bitAllowed], [bitDefault])
+    SELECT @SQstrPartNumber, b.[strLocName], b.[lngId], 0, 0, 0, 0, 1, 0
+    FROM [dbo].[tblInvLocBin] b
+    WHERE b.[strLocName] = @SQstrLocName
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] e WHERE e.[strPartNumber] = @SQstrPartNumber AND e.[strLocName] = b.[strLocName] AND e.[lngBinId] = b.[lngId]);
+END
+GO
+
+-- The same for every item stocked at the location (tblInvExt).
+CREATE PROCEDURE [dbo].[prSaveInvExtBin_ByItemByLocationNew]
+    @SQstrLocName nvarchar(255)
+AS
+BEGIN
+    INSERT INTO [dbo].[tblInvExtBin] ([strPartNumber], [strLocName], [lngBinId], [decAvail], [decAlloc], [decOnHand], [decMaximumQty], [bitAllowed], [bitDefault])
+    SELECT x.[strPartNumber], b.[strLocName], b.[lngId], 0, 0, 0, 0, 1, 0
+    FROM [dbo].[tblInvExt] x INNER JOIN [dbo].[tblInvLocBin] b ON b.[strLocName] = x.[strLocName]
+    WHERE x.[strLocName] = @SQstrLocName
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] e WHERE e.[strPartNumber] = x.[strPartNumber] AND e.[strLocName] = b.[strLocName] AND e.[lngBinId] = b.[lngId]);
+END
+GO
+
+-- The account classes with their labels, by type (Assets, Liability, Equity, Revenue, Expense).
+CREATE PROCEDURE [dbo].[SPLoadListData]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intAccClass], [strAcctType], [strDefaultLabel], ISNULL([strCustomLabel], [strDefaultLabel]) AS [strCustomLabel]
+    FROM [dbo].[tblAccountClass]
+    ORDER BY [intAccClass];
 END
 GO
 

@@ -4,10 +4,11 @@
 -- The Administrator's password is "admin": tblUsers.strPassword holds what the program compares,
 -- Base64 of the SHA-384 hash of the password's UTF-16 bytes (cUserShort.TestPasswordMatches).
 
-INSERT INTO tblCurrency (strCurrency, strCurrName, strCurrSymbol, bitTrailingSymb, strThousSymb, strDecSymb, intDecimals, strCentsName, bitHome, decExcRate, bitInactive)
-VALUES ('ZAR', 'South African Rand', 'R', 0, ',', '.', 2, 'Cents', 1, 1, 0);
-INSERT INTO tblCurrency (strCurrency, strCurrName, strCurrSymbol, bitTrailingSymb, strThousSymb, strDecSymb, intDecimals, strCentsName, bitHome, decExcRate, bitInactive)
-VALUES ('USD', 'US Dollar', '$', 0, ',', '.', 2, 'Cents', 0, 18.5, 0);
+INSERT INTO tblCurrency (strCurrency, strCurrName, strCurrSymbol, bitTrailingSymb, strThousSymb, strDecSymb, intDecimals, strCentsName, bitHome, bitInactive)
+VALUES ('ZAR', 'South African Rand', 'R', 0, ',', '.', 2, 'Cents', 1, 0);
+INSERT INTO tblCurrency (strCurrency, strCurrName, strCurrSymbol, bitTrailingSymb, strThousSymb, strDecSymb, intDecimals, strCentsName, bitHome, bitInactive)
+VALUES ('USD', 'US Dollar', '$', 0, ',', '.', 2, 'Cents', 0, 0);
+INSERT INTO tblCurrencyExc (strCurrency, dteDate, decRate, decMinRate, decMaxRate) VALUES ('USD', '2026-01-01', 18.5, 18, 19);
 GO
 
 INSERT INTO tblCountries (strCountryCode, strCountryName, strDisplayName, strTelCode) VALUES ('ZA', 'South Africa', 'South Africa', '+27');
@@ -28,7 +29,7 @@ INSERT INTO tblPOSOpts (bitDisablePOS, bitAllowDisc, bitAllowAcctSales, bitAllow
 VALUES (0, 1, 1, 1, 1, 3, 0, 1, 1, 1, 1, 0, '', 0);
 GO
 
-INSERT INTO tblUsers (strUserName, strName, strCellNumber, strEmail, strPassword, uidUserID, dteCreated, blnIsLockedOut, blnMustChange)
+INSERT INTO tblUsers (strUserName, strName, strCellNumber, strEmail, strPassword, uID, dteCreated, blnIsLockedOut, blnMustChange)
 VALUES ('Administrator', 'Administrator', '', '', 'BdOTlPCnjisD6dpCJP/jpjwYpwku468JSAsHYXDOix4tiYVaJSaGCGKejhqigxyG', NEWID(), GETDATE(), 0, 0);
 UPDATE tblUsers SET
     [blnIsAdmin] = 1,
@@ -74,6 +75,7 @@ UPDATE tblUsers SET
     [blnDeposits] = 1,
     [blnInvPDT] = 1,
     [blnARPersons] = 1,
+    [blnAPBatch] = 1,
     [blnAPBrowser] = 1,
     [blnARBrowser] = 1,
     [blnTemplates] = 1,
@@ -96,6 +98,8 @@ UPDATE tblUsers SET
     [blnWHCont] = 1,
     [blnWHMani] = 1,
     [blnWHShBrow] = 1,
+    [blnJobCost] = 1,
+    [blnDept] = 1,
     [blnSubLedger] = 1,
     [blnCLetters] = 1,
     [blnTop20] = 1,
@@ -401,7 +405,7 @@ UPDATE tblUsers SET
     [blnDashAP] = 1,
     [blnDashInventory] = 1,
     [blnDashWarehouse] = 1,
-    [blnPOApprovalsSetup] = 1,
+    [blnAPSetupPOApprovers] = 1,
     [blnApprovePurchaseOrders] = 1,
     [blnMFRWCTransfer] = 1,
     [blnInvCatMarginApproval] = 1,
@@ -418,14 +422,14 @@ UPDATE tblUsers SET
     [blnMobPhDashSalesPerf] = 1,
     [blnMobPhPOApproval] = 1,
     [blnMobPhDashTimesheet] = 1,
-    [blnBRProjClaimStmnt] = 1,
+    [blnBRProjClaimStatement] = 1,
     [blnARRRTranCancelSalesDocs] = 1,
     [blnAREditDeliveryMethod] = 1,
     [blnInvIsRepackaging] = 1,
     [blnIRRepackaging] = 1,
-    [blnInvContractBilling] = 1,
-    [blnInvContractBillingType] = 1,
-    [blnInvProcessContractBilling] = 1,
+    [blnContractBilling] = 1,
+    [blnContractBillingType] = 1,
+    [blnProcessContractBilling] = 1,
     [blnARRRecurringInvoice] = 1,
     [blnARRContractExpiry] = 1,
     [blnARRContractReconciliation] = 1,
@@ -439,6 +443,12 @@ UPDATE tblUsers SET
     [blnMFRJobStatus] = 1,
     [blnARSalesOrderEDI] = 1,
     [blnInvWorkCentres] = 1,
+    [blnAPGRVAdjustmentApproval] = 1,
+    [blnAPReturnSelection] = 1,
+    [blnAPReturnAdjustmentApproval] = 1,
+    [blnARDAAdjustmentApproval] = 1,
+    [blnMFReverseJobs] = 1,
+    [blnMFReverseJobEditQty] = 1,
     [blnIRFinInvBin] = 1,
     [blnAPPriceChangeAllowed] = 1,
     [blnGLMergeAccounts] = 1,
@@ -469,9 +479,9 @@ UPDATE tblUsers SET
     [blnAPPRBudOnPRApproval] = 1,
     [blnAPBudgetAnalysis] = 1,
     [blnMFBlockDesc] = 1,
-    [blnAPSetupPOApprovers] = 1,
-    [blnAPGRVAdjustmentApproval] = 1,
-    [blnAPReturnAdjustmentApproval] = 1,
+    [blnAPETIMSPurchasesTrans] = 1,
+    [blnOverBudgetReq] = 1,
+    [blnNonBudgetReq] = 1,
     [blnMFBOMItemCostsOnReport] = 1
 WHERE strUserName = 'Administrator';
 INSERT INTO tblUsersDocs (strUserName, strInvNumber, strSONumber, strQuoteNumber, strPINumber, strPONumber, strRCNumber, strDPNumber, strJENumber, strCNNumber, strDNNumber, strRQNumber, strQuSysNumber, strGRVNumber, strTKNumber, strSHNumber, strMSNumber, strCRNumber, strRFQNumber, strPSNumber, strDANumber, strWONumber, strJBNumber, strWPNumber, strIWONumber, strPYNumber, strCBNumber, strPRONumber, strBMNumber, dteUpdated)

@@ -1,0 +1,145 @@
+// 010 Palladium.DAL jobs (fixed assets, accounts, bins) on a company database made by the CreateDB
+// script on the SQL Server stand-in.
+using System.Data.SqlClient;
+using System.Linq;
+using Palladium.DAL;
+using Xunit;
+
+namespace Palladium.Tests.Schema
+{
+    [Collection("SqlServer")]
+    public class DalTests
+    {
+        readonly string _cnn;
+        readonly DAL.DAL _dal;
+
+        public DalTests(SqlServerFixture server)
+        {
+            _cnn = CompanyDatabase.Create(server, "CreateDB");
+            _dal = new DAL.DAL(_cnn);
+        }
+
+        static DepreciationMethod Method(string code, string desc, bool inactive = false) =>
+            new DepreciationMethod { strCode = code, strDescription = desc, intCalculationMethod = 4, decPercentage = 20m, intYears = 5, decIniPercentage = 0m, bitInactive = inactive };
+
+        [Fact]
+        public void SavedMethodIsSelectedAndSavedAgainAsAnUpdate()
+        {
+            _dal.DepreciationMethods_Save(Method("SL5", "Straight line"));
+            _dal.DepreciationMethods_Save(Method("SL5", "Straight line, 5 years"));
+
+            var read = _dal.DepreciationMethods_Select("SL5");
+            Assert.Equal("Straight line, 5 years", read.strDescription);
+            Assert.Equal(4, read.intCalculationMethod);
+            Assert.Equal(5m, read.intYears);
+            Assert.Single(_dal.DepreciationMethods_SelectAll());
+        }
+
+        [Fact]
+        public void SearchWithCriteriaMatchesTheGivenFields()
+        {
+            _dal.DepreciationMethods_Save(Method("SL5", "Straight line"));
+            _dal.DepreciationMethods_Save(Method("SL3", "Three years", inactive: true));
+            _dal.DepreciationMethods_Save(Method("RB", "Reducing balance"));
+
+            Assert.Equal(new[] { "RB", "SL5" }, _dal.DepreciationMethods_Search(new DepreciationMethod { bitInactive = false }).Select(m => m.strCode));
+            Assert.Equal("SL3", _dal.DepreciationMethods_Search(new DepreciationMethod { strCode = "SL3" }).Single().strCode);
+        }
+
+        [Fact]
+        public void TextSearchLeavesOutInactiveMethodsUnlessAsked()
+        {
+            _dal.DepreciationMethods_Save(Method("SL5", "Straight line"));
+            _dal.DepreciationMethods_Save(Method("SL3", "Straight three", inactive: true));
+
+            Assert.Equal("SL5", _dal.DepreciationMethods_Search("Straight", false).Single().strCode);
+            Assert.Equal(2, _dal.DepreciationMethods_Search("Straight", true).Count);
+        }
+
+        [Fact]
+        public void DeletedMethodTakesItsYearsWithIt()
+        {
+            _dal.DepreciationMethods_Save(Method("SL2", "Two years"));
+            _dal.DepreciationMethods_Save(Method("SL20", "Twenty years"));
+            _dal.DepreciationMethodYears_Save(new DepreciationMethodYear { strCode = "SL2", intYearNumber = 1, decPercentage = 50m });
+            _dal.DepreciationMethodYears_Save(new DepreciationMethodYear { strCode = "SL2", intYearNumber = 2, decPercentage = 50m });
+            _dal.DepreciationMethodYears_Save(new DepreciationMethodYear { strCode = "SL20", intYearNumber = 1, decPercentage = 5m });
+            Assert.Equal(2, _dal.DepreciationMethodYears_Search(new DepreciationMethodYear { strCode = "SL2" }).Count);
+
+            _dal.DepreciationMethods_Delete("SL2");
+
+            Assert.Equal("SL20", _dal.DepreciationMethods_SelectAll().Single().strCode);
+            Assert.Empty(_dal.DepreciationMethodYears_Search(new DepreciationMethodYear { strCode = "SL2" }));
+        }
+
+        [Fact]
+        public void SavedAccountIsSelectedByNumber()
+        {
+            _dal.Account_Save(new Account { intGLNumber = "1000", strDesc = "Bank", intAccType = 1, intGroupCode = 1, intAccClass = 1, bitBank = true, decBalance = 10m, intCheqNumber = 7, strCurrency = "ZAR" });
+
+            var read = _dal.Accounts_Select("1000");
+            Assert.Equal("Bank", read.strDesc);
+            Assert.Equal(true, read.bitBank);
+            Assert.Equal(7, read.intCheqNumber);
+            Assert.Equal("1000", _dal.Accounts_SelectAll().Single().intGLNumber);
+        }
+
+        [Fact]
+        public void DepreciationRunGetsAssetsInUseWithTheirTypeAccounts()
+        {
+            _dal.Account_Save(new Account { intGLNumber = "1500", strDesc = "Accumulated depreciation" });
+            _dal.Account_Save(new Account { intGLNumber = "6500", strDesc = "Depreciation" });
+            _dal.AssetTypes_Save(new AssetType { strCode = "VEH", strDescription = "Vehicles", intDepAccNo = "1500", intExpAccNo = "6500", blnUpdateGLCode1 = true });
+            _dal.Assets_Save(new Asset { strAssetCode = "CAR1", strAssetDesc = "Car", strAssetTypeCode = "VEH", decDepreciableValue = 1000m, strDepreciationCode1 = "SL5" });
+            _dal.Assets_Save(new Asset { strAssetCode = "CAR2", strAssetDesc = "Sold car", strAssetTypeCode = "VEH", dteDisposalDate = new System.DateTime(2026, 1, 31) });
+
+            var asset = _dal.GetDepreciatableAssets().Single();
+            Assert.Equal("CAR1", asset.strAssetCode);
+            Assert.Equal("Accumulated depreciation", asset.AccumulatedAccDesc);
+            Assert.Equal("Depreciation", asset.DepreciationDesc);
+            Assert.Equal(1000m, asset.DepreciableValue);
+            Assert.Equal("SL5", asset.strDepreciationCode1);
+            Assert.True(asset.blnUpdateGLCode1);
+        }
+
+        [Fact]
+        public void ItemBinsAreFoundWithTheirBinAndEditRight()
+        {
+            long binId;
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                binId = _dal.SaveInvBinLocation(new InvLocationBin { strLocName = "Main", strBinCode = "A-01", strDescription = "Aisle A", bitPickingBin = true }, cn, null);
+                Assert.Equal(1, _dal.SaveInvBinExtItems(new InvBinExt { strPartNumber = "WIDGET", strLocName = "Main", lngBinId = binId, decOnHand = 4m, bitAllowed = true }, cn, null));
+                new SqlCommand("INSERT INTO tblInvLocBinSec (strLocName, strBinCode, strUserName) VALUES ('Main', 'A-01', 'Anna')", cn).ExecuteNonQuery();
+            }
+
+            var bin = _dal.BinExt_Search(new InvBinExt { strPartNumber = "WIDGET", strLocName = "Main", strUserName = "Bert" }).Single();
+            Assert.Equal("A-01", bin.strBinCode);
+            Assert.Equal(4m, bin.decOnHand);
+            Assert.False(bin.IsAllowEditing);
+            Assert.True(_dal.BinExt_Search(new InvBinExt { strPartNumber = "WIDGET", strUserName = "Anna" }).Single().IsAllowEditing);
+        }
+
+        [Fact]
+        public void CustomerSearchHidesSecuredCategoriesFromOtherUsers()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblCustomers (strCustName, strCustCategory) VALUES ('Open Ltd', 'RETAIL'), ('Secret Ltd', 'VIP'); INSERT INTO tblCustomerCatSec (strCustCategory, strUserName) VALUES ('VIP', 'Anna')", cn).ExecuteNonQuery();
+            }
+
+            Assert.Equal(new[] { "Open Ltd" }, _dal.Customer_Search(new Customer(), "Bert", false).Select(c => c.strCustName));
+            Assert.Equal(2, _dal.Customer_Search(new Customer(), "Anna", false).Count);
+            Assert.Equal(2, _dal.Customer_Search(new Customer(), "Bert", true).Count);
+        }
+
+        [Fact]
+        public void MethodWithoutCodeIsRefusedWithSqlException()
+        {
+            Assert.Throws<SqlException>(() => _dal.DepreciationMethods_Save(new DepreciationMethod { strDescription = "No code" }));
+            Assert.Empty(_dal.DepreciationMethods_SelectAll());
+        }
+    }
+}
