@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Friend Class cUserShort
     Private m_Password As String
     Friend m_UserName As String
@@ -60,6 +60,12 @@ End Class
 
 Friend Class clUserShort
     Inherits CollectionBase
+
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As cUserShort
+        Get
+            Return CType(Me.InnerList(Index), cUserShort)
+        End Get
+    End Property
 
     Public Sub New(ByVal strUserName As String)
         Dim cmdReadUserDetails As New SqlCommand("SELECT tblUsers.strUserName,strPassword FROM tblUsers WHERE strUserName=@SQstrUserName", cn)

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Namespace NorreLio.ObberenEnterprise
 Public Class frmAccountItemAlloc
 

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports C1.Win.C1FlexGrid
 Imports Excel = Microsoft.Office.Interop.Excel
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Partial Public Class frmBrowserAP

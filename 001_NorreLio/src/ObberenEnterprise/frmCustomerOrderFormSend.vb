@@ -4,7 +4,7 @@ Imports System.Threading
 Imports System.Data.SqlClient
 Imports System.IO
 Imports Obberen.Controls
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Public Class frmCustomerOrderFormSend

@@ -1,5 +1,5 @@
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.Obberen.Common.My.Resources
 
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
@@ -239,7 +239,7 @@ Partial Class frmMain
         'PictureBox2
         '
         Me.PictureBox2.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
-        Me.PictureBox2.Image = My.Resources.Resources.Obberen_Premium_Header_Banner_535_x_64
+        Me.PictureBox2.Image = My.Resources.Resources.Palladium_Premium_Header_Banner_535_x_64
         Me.PictureBox2.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Padding = New System.Windows.Forms.Padding(7, 8, 0, 0)
@@ -252,7 +252,7 @@ Partial Class frmMain
         Me.PictureBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PictureBox1.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
-        Me.PictureBox1.Image = My.Resources.Resources.Obberen_Premium_Tile_1595_x_65
+        Me.PictureBox1.Image = My.Resources.Resources.Palladium_Premium_Tile_1595_x_65
         Me.PictureBox1.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Padding = New System.Windows.Forms.Padding(7, 7, 7, 0)

@@ -1,15 +1,7 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmMain_Control
     Inherits System.Windows.Forms.Form
-
-    Public DefaultOptions As New Global.Obberen.Entities.CoOptEntity
-
-    Public strPartNumber As String
-    Public strLocation As String
-    Public decQty As Decimal
-    Public decVal As Decimal
-    Public strBinCode As String
 
     Public Sub New()
         InitializeComponent()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Class frmMain_Home
     Inherits System.Windows.Forms.Form
 

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Manufacturing tab of the main menu: shows only the tasks and reports the current user may open,
 ''' plus the module's custom reports read from tblCustRpt.
@@ -35,7 +35,7 @@ Public Class frmMain_Manufacture
     Private Sub lvwMenu_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMenu.DoubleClick
         If lvwMenu.SelectedItems.Count = 0 Then Exit Sub
         Try
-            If Global.Obberen.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
             txtFocus.Focus()
             ' Rights are checked again on open, even though items the user lacks were removed at
             ' load.
@@ -103,7 +103,7 @@ Public Class frmMain_Manufacture
         If mSystemVariables.PL_oCurrentUser.MFR = False Then Exit Sub
 
         Try
-            If Global.Obberen.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
             Select Case CStr(lvwReports.SelectedItems(0).Tag)
                 Case "MANWIP"
                     Dim frmRpt As New frmRptManWIP : frmRpt.Show()

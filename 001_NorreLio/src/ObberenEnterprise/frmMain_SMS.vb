@@ -1,6 +1,6 @@
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports System.Data.SqlClient
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmMain_SMS
     Private Sub frmMain_SMS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -25,14 +25,14 @@ Public Class frmMain_SMS
 
         Try
 
-            If Global.Obberen.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
 
             Me.txtFocus.Focus()
 
             ' These tags must match the Tag values set on the designer items.
             Select Case Me.lvwMenu.SelectedItems(0).Tag
                 Case "Messages"
-                    Dim SMSMessages As New Global.Obberen.Views.SMS.SMSMessages
+                    Dim SMSMessages As New Global.Palladium.Views.SMS.SMSMessages
                     SMSMessages.Show()
 
                 Case "Reminders"
@@ -40,7 +40,7 @@ Public Class frmMain_SMS
                     frmSMSReminders.Show()
 
                 Case "Marketing"
-                    Dim SMSMarketing As New Global.Obberen.Views.SMS.SMSMarketing
+                    Dim SMSMarketing As New Global.Palladium.Views.SMS.SMSMarketing
                     SMSMarketing.Show()
 
                 Case "DebtCollection"
@@ -70,7 +70,7 @@ Public Class frmMain_SMS
         If (PL_oCurrentUser.SMSR = False) Then Exit Sub
 
         Try
-            If Global.Obberen.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
 
             Select Case CType(Me.lvwReports.SelectedItems(0).Tag, String)
                 Case "SL"

@@ -5,15 +5,15 @@ Imports C1.C1Excel
 Imports Excel
 Imports System.Data.OleDb
 
-Imports Obberen.ViewModels
-Imports Obberen.ViewModels.HelperClasses
-Imports Obberen.Views
+Imports Palladium.ViewModels
+Imports Palladium.ViewModels.HelperClasses
+Imports Palladium.Views
 
-Imports Obberen.Common.Enums
-Imports Obberen.Views.AccountsReceivable
-Imports Obberen.ViewModels.AccountsReceivable
+Imports Palladium.Common.Enums
+Imports Palladium.Views.AccountsReceivable
+Imports Palladium.ViewModels.AccountsReceivable
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Workshop main screen. At load, menu items and report rows the user has no right to are removed,
 ''' and each double-click checks the same right again before opening anything. Tags set in the
@@ -88,19 +88,19 @@ Public Class frmMain_Workshop
                     If PL_oCurrentUser.WSInvoice = False Then Exit Sub
                     ' Invoice, process and quote all use the same CreateQuotation view; the
                     ' transaction type passed in chooses the mode.
-                    Dim oVM As New CreateQuotationViewModel(Common.Enums.WSTransactionType.Invoice, False)
+                    Dim oVM As New CreateQuotationViewModel(Global.Palladium.Common.Enums.WSTransactionType.Invoice, False)
                     Dim oView As New Views.Workshop.CreateQuotation(oVM)
                     oView.Show()
 
                 Case "ProcessJob"
                     If PL_oCurrentUser.WSProcessJob = False Then Exit Sub
-                    Dim oVM As New CreateQuotationViewModel(Common.Enums.WSTransactionType.Process, False)
+                    Dim oVM As New CreateQuotationViewModel(Global.Palladium.Common.Enums.WSTransactionType.Process, False)
                     Dim oView As New Views.Workshop.CreateQuotation(oVM)
                     oView.Show()
 
                 Case "CreateQuotation"
                     If PL_oCurrentUser.WSQuote = False Then Exit Sub
-                    Dim oVM As New CreateQuotationViewModel(Common.Enums.WSTransactionType.Quote, False)
+                    Dim oVM As New CreateQuotationViewModel(Global.Palladium.Common.Enums.WSTransactionType.Quote, False)
                     Dim oView As New Views.Workshop.CreateQuotation(oVM)
                     oView.Show()
 
@@ -155,7 +155,7 @@ Public Class frmMain_Workshop
                 ' No right is checked for Owners here or in LoadTheForm, so every user who reaches
                 ' this menu can open it.
                 Case "Owners"
-                    Dim viw As New Global.Obberen.Workshop.Maintenance.Owners
+                    Dim viw As New Global.Palladium.Workshop.Maintenance.Owners
                     viw.Show()
 
             End Select

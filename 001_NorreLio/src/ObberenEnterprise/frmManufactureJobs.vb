@@ -1,7 +1,7 @@
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports System.IO
 Imports Obberen.Common.Helpers
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Partial Public Class frmManufactureJobs

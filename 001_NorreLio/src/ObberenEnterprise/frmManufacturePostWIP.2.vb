@@ -4,7 +4,7 @@ Imports Obberen.DAL
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 Imports Obberen.DataAccess.Repository
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Obberen.BusinessService
 Namespace NorreLio.ObberenEnterprise
 Partial Public Class frmManufacturePostWIP

@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Imports NorreLio.ObberenEnterprise.Constants
 Imports NorreLio.ObberenEnterprise.Enumerations

@@ -1,7 +1,7 @@
 Imports C1.Win.C1FlexGrid
 Imports DevExpress.XtraRichEdit.Model
 Imports Obberen.DAL
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports System.Data.SqlClient
 Imports NorreLio.Obberen.ViewModels
 Imports NorreLio.Obberen.BusinessService

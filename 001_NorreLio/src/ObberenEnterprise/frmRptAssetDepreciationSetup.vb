@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Public Class frmRptAssetDepreciationSetup

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports GrapeCity.ActiveReports.Viewer.Win
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Public Class frmRptCentersCompare

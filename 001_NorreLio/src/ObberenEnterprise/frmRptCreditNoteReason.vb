@@ -2,7 +2,7 @@ Imports C1.Win.C1FlexGrid
 Imports C1.C1Excel
 Imports System.ComponentModel
 Imports GrapeCity.ActiveReports.SectionReportModel
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Namespace NorreLio.ObberenEnterprise
 Public Class frmRptCreditNoteReason
     Dim OptionsForm As frmRptCreditNoteReasonSetup

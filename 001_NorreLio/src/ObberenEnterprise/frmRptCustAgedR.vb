@@ -6,9 +6,9 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports Obberen.Constants
 Imports NorreLio.Obberen.Enums
 
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Obberen.DataAccess.Constants.Common.Settings
-Imports NorreLio.Obberen.Common.Settings.Constants
+Imports NorreLio.Palladium.Common.Settings.Constants
 
 Imports Obberen.DataAccess.Constants.Sales
 Imports Obberen.DataAccess.Constants.Finance

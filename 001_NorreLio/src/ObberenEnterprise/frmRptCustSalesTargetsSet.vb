@@ -1,6 +1,6 @@
 Imports System.Data
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Namespace NorreLio.ObberenEnterprise
 ''' <summary>
 ''' Setup dialog for the sales targets report. The caller reads the pickers, chkIncTaxes and the

@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports System.Data.SqlClient
 Imports System.Drawing.Text
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Public Class frmRptIncomeSetup

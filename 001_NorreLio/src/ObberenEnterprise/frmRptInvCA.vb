@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Export.Excel.Section
 Imports GrapeCity.ActiveReports.Export.Pdf.Section

@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Public Class frmRptInvLedger

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.SectionReportModel
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 ''' <summary>

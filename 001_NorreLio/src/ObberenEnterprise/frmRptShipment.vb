@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Export.Excel.Section
 Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 ''' <summary>

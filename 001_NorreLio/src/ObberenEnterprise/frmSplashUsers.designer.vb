@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSplashUsers
     Inherits System.Windows.Forms.Form
@@ -293,7 +293,7 @@ Partial Class frmSplashUsers
         '
         'PictureBox2
         '
-        Me.PictureBox2.Image = My.Resources.Resources.Obberen_Premium_Header_Banner_535_x_64
+        Me.PictureBox2.Image = My.Resources.Resources.Palladium_Premium_Header_Banner_535_x_64
         Me.PictureBox2.Location = New System.Drawing.Point(5, 5)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(536, 65)

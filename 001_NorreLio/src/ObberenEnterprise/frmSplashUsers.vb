@@ -1,10 +1,10 @@
 Imports System.Security.Cryptography
 Imports System.Windows.Forms
-Imports Obberen.Common
+Imports Palladium.Common
 Imports System.Data.SqlClient
 Imports System.Data
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmSplashUsers
     Private IsMustChange As Boolean = False
     Public IsPasswordChanged As Boolean = False
@@ -124,7 +124,7 @@ Public Class frmSplashUsers
             ' CheckMustChange has already shown the message, so the dialog is skipped.
             If IsMustChange Then Exit Sub
 
-            Dim frogotPass = New Obberen.LogIn.ForgotPassword(username)
+            Dim frogotPass = New Global.Palladium.LogIn.ForgotPassword(username)
             Dim frogotPassResult As Boolean? = frogotPass.ShowDialog()
             ' The dialog returns Boolean?; only True counts, while False or Nothing leaves the
             ' flag unset.
@@ -147,7 +147,7 @@ Public Class frmSplashUsers
 
             If IsMustChange Then Exit Sub
 
-            Dim resetPass = New Obberen.LogIn.ResetPassword(username)
+            Dim resetPass = New Global.Palladium.LogIn.ResetPassword(username)
             Dim resetPassResult As Boolean? = resetPass.ShowDialog()
             If resetPassResult = True Then
                 IsPasswordChanged = True

@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.Obberen.BusinessService.Settings
 Imports NorreLio.Obberen.Entities.FormSettings
 Imports NorreLio.Obberen.ViewModels.FormSettings

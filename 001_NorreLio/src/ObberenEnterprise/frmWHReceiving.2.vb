@@ -4,7 +4,7 @@ Imports RennoLia
 Imports Obberen.Common
 Imports Obberen.Common.Helpers
 Imports NorreLio.Obberen.Common.Tax
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.ObberenEnterprise.clsInventory
 Imports NorreLio.Obberen.Common.Logger
 Imports NorreLio.Obberen.Common.Data

@@ -1,6 +1,6 @@
 Imports System.Reflection
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.Obberen.Common.Varios
 Imports NorreLio.Obberen.BusinessService
 Imports NorreLio.Obberen.Entities

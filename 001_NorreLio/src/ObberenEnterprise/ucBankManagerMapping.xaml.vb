@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common.Settings.mSettings
+Imports NorreLio.Palladium.Common.Settings.mSettings
 Imports DevExpress.Xpf.Editors.Validation
 Imports DevExpress.Xpf.Editors
 Imports System.Windows.Controls

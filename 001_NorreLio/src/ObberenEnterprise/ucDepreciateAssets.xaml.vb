@@ -1,6 +1,6 @@
 Imports Obberen
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Obberen.DAL
 Imports DevExpress.Xpf.Editors
 Imports System.Windows.Controls

@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.Obberen.Common
 Imports Obberen.ViewModels.ControlPanel
 Imports Obberen.Views

@@ -2,7 +2,7 @@ Imports System.Windows.Controls
 Imports System.Windows
 Imports System.Windows.Interop
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 

@@ -1,7 +1,7 @@
 #Region " Imports "
 
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 #End Region
 

@@ -7,7 +7,7 @@ Imports Obberen.DAL
 Imports DevExpress.Xpf.Grid
 Imports System.Windows
 Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.ObberenEnterprise
 Public Class ucRptListIncomeDept

@@ -5,13 +5,13 @@ Partial Class clUsers
     Inherits CollectionBase
 
 #Region " Properties "
-    Default Public ReadOnly Property User(ByVal Index As Integer) As cUser
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As cUser
         Get
             Return CType(Me.InnerList(Index), cUser)
         End Get
     End Property
 
-    Default Public ReadOnly Property User(ByVal UserName As String) As cUser
+    Default Public ReadOnly Property Item(ByVal UserName As String) As cUser
         Get
             For i As Integer = 0 To Me.InnerList.Count - 1
                 Dim oUser As cUser = CType(Me.InnerList(i), cUser)

@@ -4,7 +4,7 @@ Imports C1.C1Excel
 Imports C1.Win.C1FlexGrid
 Imports Palladium.DAL
 Imports Palladium.Common
-Imports Palladium.Common.Settings.mEnums
+Imports NorreLio.Palladium.Common.Settings.mEnums
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmInvCountNew

@@ -12,7 +12,6 @@ Imports NorreLio.Palladium.Common.Tax
 Imports NorreLio.Palladium.Common.Settings
 Imports System.Data.SqlClient
 Imports C1.C1Excel
-Imports Palladium.Common.Settings
 Imports Palladium.BusinessService.Shared
 Imports Palladium.Views.Accountability
 

@@ -90,7 +90,7 @@ Partial Public Class frmMain
     End Class
     Private Sub SyncOnStart()
         Dim _SyncOfflinePos = New Global.Palladium.ViewModels.HelperClasses.SyncOfflinePos()
-        Dim _frmProgressDialog As New NorreLio.Palladium.Common.frmProgressDialog
+        Dim _frmProgressDialog As New frmProgressDialog
         _frmProgressDialog.Text = Application.ProductName
         _frmProgressDialog.lblStatus.Text = "Synchronizing data with server..."
         _frmProgressDialog.TopMost = False

@@ -176,7 +176,7 @@ Partial Public Class frmMain
     ''' mmf is typed as a class nested in frmMain. WithEvents allows Handles clauses on whatever
     ''' events that nested class declares.
     ''' </summary>
-    Friend WithEvents mmf As frmMain.MyMessageFilter
+    Private WithEvents mmf As MyMessageFilter
     ''' <summary>
     ''' Short holds 16 bits, so values range from -32768 to 32767. By default Visual Basic raises an
     ''' OverflowException if arithmetic on this field goes past that range.

@@ -12,8 +12,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmMain_Control
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents lvwMenu As System.Windows.Forms.ListView
-
     Public DefaultOptions As CoOptEntity
     ''' <summary>
     ''' Runs once on load: picks a font size for the screen DPI, renames entries to the company's

@@ -1,6 +1,22 @@
 Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMain_Home
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -944,5 +960,27 @@ Partial Class frmMain_Home
 
     End Sub
 
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents lvwMenu As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents gbMyPalladium As System.Windows.Forms.GroupBox
+    Friend WithEvents lnkBulletins As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkTasks As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkMyStatistics As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkMyAccount As System.Windows.Forms.LinkLabel
+    Friend WithEvents gbCurrentSessionDate As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmdChange As System.Windows.Forms.Button
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents tpgBusinessIntelligence As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents imgListBI As System.Windows.Forms.ImageList
+    Friend WithEvents tpgDashboard As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents ElementHost1 As System.Windows.Forms.Integration.ElementHost
+    Friend WithEvents pbLoading As System.Windows.Forms.PictureBox
 End Class
 End Namespace

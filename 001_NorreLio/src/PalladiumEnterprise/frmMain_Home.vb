@@ -341,6 +341,36 @@ Partial Public Class frmMain_Home
         ' The list is reloaded whether or not the delete succeeded.
         LoadSQLViews()
     End Sub
+
+    ''' <summary>
+    ''' Lists the cubes of tblCubeViews under Standard Cubes and then Custom Cubes; the first custom
+    ''' cube's index is customIndexStart. The other groups' items stay.
+    ''' </summary>
+    Private Sub LoadSQLViews()
+        Try
+            For i As Integer = lvwBusinessIntelligence.Items.Count - 1 To 0 Step -1
+                Dim grp As ListViewGroup = lvwBusinessIntelligence.Items(i).Group
+                If grp IsNot Nothing AndAlso (grp.Name = "lvgStandardViews" OrElse grp.Name = "lvgCustomViews") Then lvwBusinessIntelligence.Items.RemoveAt(i)
+            Next
+            If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
+            Dim cmd As New SqlClient.SqlCommand("SELECT strViewName, strDesc, bitCustomView FROM tblCubeViews ORDER BY bitCustomView, strViewName", mSystemVariables.cn)
+            customIndexStart = -1
+            Using rdr As SqlClient.SqlDataReader = cmd.ExecuteReader
+                While rdr.Read
+                    Dim blnCustom As Boolean = CBool(rdr("bitCustomView"))
+                    Dim item As ListViewItem = lvwBusinessIntelligence.Items.Add(CStr(rdr("strViewName")))
+                    item.ToolTipText = If(IsDBNull(rdr("strDesc")), "", CStr(rdr("strDesc")))
+                    item.Group = lvwBusinessIntelligence.Groups(If(blnCustom, "lvgCustomViews", "lvgStandardViews"))
+                    If blnCustom AndAlso customIndexStart = -1 Then customIndexStart = item.Index
+                End While
+            End Using
+            If customIndexStart = -1 Then customIndexStart = lvwBusinessIntelligence.Items.Count
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        Finally
+            If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
+        End Try
+    End Sub
 #End Region
 
     ''' <summary>

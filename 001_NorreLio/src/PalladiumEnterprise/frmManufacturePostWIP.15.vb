@@ -3,7 +3,6 @@ Imports NorreLio.PalladiumEnterprise.mTransactions
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 Imports Palladium.Common
-Imports Palladium.Common.Settings
 Imports Palladium.Controls
 Imports Palladium.Views.BusinessService
 Imports Palladium.Views.AppResources

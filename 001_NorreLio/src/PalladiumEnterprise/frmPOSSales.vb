@@ -12,15 +12,15 @@ Imports Palladium.Common.Core.SMS
 Imports Palladium.Common.Core.DRM
 Imports Palladium.Common.Core.Functions
 Imports DevExpress.XtraReports.UI
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.Palladium.Common.Settings.mEnums
-Imports Palladium.Common.Settings.mEntEnums
+Imports NorreLio.Palladium.Common.Settings.mEntEnums
 Imports Palladium.Common.Core.PFile
 Imports Palladium.Common.Core.PrintTools.Reports
 Imports NorreLio.Palladium.Common.Tax.clTaxCodes
 Imports NorreLio.Palladium.Common.Tax.clTaxExemptions
 Imports NorreLio.Palladium.Common.Core.Reports.Printing
-Imports Palladium.Common.Settings.Non_Persisted
+Imports NorreLio.Palladium.Common.Settings.Non_Persisted
 Imports NorreLio.Palladium.Common.Settings.mEntSettings
 Imports Palladium.Common.Core.Functions.PriceObj
 

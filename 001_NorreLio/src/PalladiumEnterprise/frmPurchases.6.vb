@@ -1,7 +1,6 @@
 #Region "Imports"
 Imports System
 Imports System.Data
-Imports Palladium.Common.Settings
 Imports NorreLio.Palladium.Common.Settings
 Imports C1.Win.C1FlexGrid
 Imports C1.Win.C1Schedule

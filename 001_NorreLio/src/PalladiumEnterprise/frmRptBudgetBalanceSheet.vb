@@ -371,7 +371,7 @@ Public Class frmRptBudgetBalanceSheet
                 aReport.BudgetStart.Value = Format(OptionsForm.dtpStartBudget.Value, "MMMM")
                 aReport.BudgetFinish.Value = Format(OptionsForm.dtpFinishBudget.Value, "MMMM")
                 aReport.DecimalPlaces.Value = PL_CurrencyDecimal
-                aReport.Footer.Value = mSysVariables.PL_ReportFooter
+                aReport.Footer.Value = mSystemVariables.PL_ReportFooter
                 Viewer1.LoadDocument(aReport)
             Catch ex As Exception
                 ErrorDialog.Show(ex, Me, False)

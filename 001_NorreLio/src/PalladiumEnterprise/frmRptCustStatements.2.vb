@@ -522,7 +522,7 @@ Partial Public Class frmRptCustStatements
                             crCompRpt.Close()
                             crCompRpt.Dispose()
                             If OptionsForm.lvwNames.SelectedItems.Count = 1 And OptionsForm.optFilterByCustomer.Checked = True Then
-                                Throw New Settings.NoDataFoundException("No Statement data matching criteria found for " & Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_NameCustomer & ": " & lvwSelected.Text & ".")
+                                Throw New Settings.NoDataFoundException("No Statement data matching criteria found for " & Global.NorreLio.PalladiumEnterprise.mSystemVariables.PL_NameCustomer & ": " & lvwSelected.Text & ".")
                             End If
                             Continue For
                         Catch ex As Exception

@@ -1,6 +1,6 @@
 Imports Palladium.Common
 Imports Palladium.Common.Validators
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Common.Formatter
 Imports Palladium.Common.ReportDataHelper
 Imports Palladium.Common.Enums

@@ -5,7 +5,6 @@ Imports Palladium.Common
 Imports Palladium.Common.Enums
 Imports Palladium.Common.Extensions
 Imports Palladium.Common.Interfaces
-Imports Palladium.Common.Settings
 Imports Palladium.Controls
 Imports Palladium.DAL.DbEntities
 Imports Palladium.DataAccessLayer.Common.Extensions

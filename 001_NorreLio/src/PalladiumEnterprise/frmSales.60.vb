@@ -15,7 +15,7 @@ Imports RennoLia.SalesDataSetTableAdapters
 Imports PointOfSale
 Imports RennoLia.OrderDocTableAdapters
 Imports System.Linq
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Common.Documents.Order
 Imports Palladium.ViewModels.Order
 Imports Palladium.BusinessService

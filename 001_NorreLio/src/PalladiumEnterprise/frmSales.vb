@@ -3,7 +3,6 @@ Imports Palladium
 Imports Palladium.DAL
 Imports Palladium.Common
 Imports PalladiumWPF.Palladium.Common
-Imports Palladium.Common.Settings
 Imports Microsoft.Office.Interop
 Imports PalladiumWPF.Palladium.Common.General
 Imports C1.C1Excel

@@ -10,7 +10,7 @@ Imports GrapeCity.ActiveReports.Export
 Imports GrapeCity.ActiveReports.Export.Excel.Section
 Imports GrapeCity.ActiveReports.Export.Pdf.Section
 Imports Palladium.DAL
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Common.Tax
 Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.DAL

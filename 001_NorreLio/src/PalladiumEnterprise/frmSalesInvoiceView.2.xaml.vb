@@ -2,7 +2,6 @@ Imports DevExpress.Xpf.Grid
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Math
-Imports Palladium.Common.Settings
 Imports Crystal = CrystalDecisions.CrystalReports
 Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.ReportSource

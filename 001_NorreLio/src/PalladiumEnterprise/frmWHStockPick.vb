@@ -1,4 +1,4 @@
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Common.Enums
 Imports Palladium.DAL
 Imports NorreLio.Palladium.Common.Settings.mEntEnums

@@ -7,7 +7,7 @@ Imports DevExpress.Xpf.Printing
 Imports DevExpress.Xpo
 Imports Palladium.BusinessService
 Imports Palladium.Common
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Controls
 Imports Palladium.DAL
 Imports Palladium.Entities

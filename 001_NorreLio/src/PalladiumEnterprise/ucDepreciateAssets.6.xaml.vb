@@ -4,7 +4,6 @@ Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Documents
 Imports Palladium.DAL
-Imports Palladium.Common.Settings
 Imports Palladium.DataAccess.Repository
 Imports Palladium.BusinessService
 Imports NorreLio.Palladium.Common.Settings

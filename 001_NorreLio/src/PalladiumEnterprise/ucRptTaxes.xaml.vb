@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Windows.Controls
 Imports DevExpress.Xpf.Editors
 Imports DevExpress.Xpf.Grid
-Imports Palladium.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 Imports System.Data.Common
 Imports Palladium.DAL
 Namespace NorreLio.PalladiumEnterprise

@@ -1,6 +1,6 @@
 Imports NorreLio.Palladium.Common.Settings.mEnums
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Fixed-asset start screen. Each list item's Tag selects what the double-click handlers open.
 ''' </summary>

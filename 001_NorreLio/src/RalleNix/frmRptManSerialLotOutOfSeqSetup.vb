@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common.Settings
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.RalleNix
 Public Class frmRptManSerialLotOutOfSeqSetup

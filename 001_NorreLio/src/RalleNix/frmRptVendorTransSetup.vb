@@ -90,7 +90,7 @@ Public Class frmRptVendorTransSetup
 
          End If
 
-         If mSysVariables.MainForm.blnBPToolsMode = False Then
+         If mSystemVariables.MainForm.blnBPToolsMode = False Then
             ' A category with no rows in tblVendorCatSec is open to everyone. A category that has
             ' rows is listed only if one of them names the current user. The check is skipped in
             ' BP tools mode. The search and inactive filters already add a WHERE, so this clause
