@@ -11,7 +11,6 @@ using System.Windows;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.Entities.Constants.Reads;
 using Palladium.CustomControls;
 using System;
 using System.Threading.Tasks;

@@ -1,4 +1,5 @@
 using GalaSoft.MvvmLight;
+using ViewModelBase = GalaSoft.MvvmLight.ViewModelBase;
 using Palladium.Common;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;

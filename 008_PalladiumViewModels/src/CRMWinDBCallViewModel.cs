@@ -2,7 +2,6 @@ using Newtonsoft.Json;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Import;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.CRM;
 using Palladium.Entities;

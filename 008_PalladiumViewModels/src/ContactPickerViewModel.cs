@@ -1,4 +1,3 @@
-using Palladium.Common.Functions;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;

@@ -13,7 +13,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using PallComLibTx;
 using System.Windows.Threading;
 namespace Palladium.ViewModels
 {

@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Linq;
 using Palladium.Common.Enums;
-using Palladium.Common.Model.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
@@ -10,7 +9,6 @@ using Palladium.Reports;
 using System.Collections.ObjectModel;
 using Palladium.BusinessService;
 using Palladium.ViewModels.AccountsReceivable;
-using static Palladium.Common.Model.Entities.CommonEntities;
 using System.Web;
 using System.Data.SqlTypes;
 

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using Palladium.Common;
 using Palladium.Common.Shared;
-using Palladium.Logic;
 using Palladium.Entities;
 using Palladium.Common.Enums;
 using System.Collections.ObjectModel;
@@ -17,7 +16,6 @@ using Palladium.CustomControls;
 using DevExpress.Docs;
 using System.Security.Cryptography;
 using Microsoft.VisualBasic.Logging;
-using Palladium.Entities.PartsInquiry;
 using DevExpress.Spreadsheet;
 using DevExpress.Mvvm.UI;
 

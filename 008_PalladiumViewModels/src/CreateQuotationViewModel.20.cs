@@ -3,19 +3,13 @@ using GalaSoft.MvvmLight.Command;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Security;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using Palladium.Model.Helpers;
 using Palladium.Reports;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.WebServices;
-using PallComLibDB;
 using NorreLio.Palladium.Common.Settings;
-using PallComLibSt.PallComMsg;
-using PallComLibSt.PallComMsg.PallComEmbeddedMessaging;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -25,14 +19,11 @@ using System.Linq;
 using System.Text;
 using System.Threading.Tasks;
 using System.Windows;
-using PalComMsgTx;
-using PallComLibTx;
 using Microsoft.VisualBasic.FileIO;
 using DevExpress.Mvvm;
 using Palladium.CustomControls;
 using Palladium.BusinessService;
 using Palladium.Common.Constants;
-using Palladium.Common.Helpers.Collections;
 
 namespace Palladium.ViewModels
 {

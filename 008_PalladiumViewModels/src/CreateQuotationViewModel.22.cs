@@ -9,7 +9,6 @@ using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Common;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;

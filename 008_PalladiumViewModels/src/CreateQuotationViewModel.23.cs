@@ -1,15 +1,12 @@
 using DevExpress.Mvvm;
 using Palladium.BusinessService;
-using Palladium.Common.Delegates;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities;
-using Palladium.Entities.Accounts;
-using Palladium.ViewModels.Helpers;
 using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Shared;
+using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;
@@ -19,15 +16,10 @@ using GrapeCity.ActiveReports.Export.Pdf.Extensibility;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Common.Shared;
 using GrapeCity.ActiveReports;
-using Palladium.Common.Views;
 using System.ComponentModel;
-using Palladium.Common.BaseViewModels;
 using Palladium.CustomControls;
-using Palladium.CustomControls.PartnerLookup;
-using Palladium.CustomControls.PaymentDetailsLookup;
 using Newtonsoft.Json;
 using DevExpress.Xpf.Printing;
-using Palladium.ViewModels.WorkShopTerminal;
 
 namespace Palladium.ViewModels
 {

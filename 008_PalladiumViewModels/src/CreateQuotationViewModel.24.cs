@@ -1,40 +1,19 @@
 using GrapeCity.ActiveReports;
 using Newtonsoft.Json;
 using OpenPop.Mime;
-using Palladium.BusinessService.CRMService;
 using Palladium.Common;
-using Palladium.Common.Data;
 using Palladium.Common.Enums;
-using Palladium.Common.Extensions;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
-using Palladium.Common.Settings.Enums;
+using NorreLio.Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings.Enums;
 using Palladium.Common.Shared;
-using Palladium.Common.Tax;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Core;
-using Palladium.DataAccess.Repository.Inventory.Core;
-using Palladium.DataAccess.Repository.Inventory.Reporting;
-using Palladium.DataAccess.Repository.Purchase;
-using Palladium.DataAccess.Repository.Reporting;
-using Palladium.DataAccess.Repository.WorkShop;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.Inventory.Core;
-using Palladium.Entities.Inventory.Reporting;
-using Palladium.Entities.Journals;
-using Palladium.Entities.Job;
-using Palladium.Entities.WorkShop;
-using Palladium.Models;
-using Palladium.Models.AccountsReceivable;
-using Palladium.Reports.SalesReports;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.Inventory.Core;
-using Palladium.ViewModels.Inventory.IssueStock;
-using Palladium.ViewModels.Inventory.Pricing;
-using Palladium.ViewModels.Inventory.Reporting;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using System;
@@ -48,21 +27,16 @@ using System.Runtime.Serialization;
 using System.Windows.Forms.VisualStyles;
 
 using static Palladium.Common.Enums.EnumConstants;
-using static Palladium.Common.Settings.Constants;
+using static NorreLio.Palladium.Common.Settings.Constants;
 using static Palladium.Common.Shared.SystemVariables;
 using static NorreLio.Palladium.Common.Settings.mSysVariables;
-using static Palladium.Common.Settings.Enums.AppEnums;
+using static NorreLio.Palladium.Common.Settings.Enums.AppEnums;
 using static NorreLio.Palladium.Common.Settings.mEntEnums;
-using static Palladium.Common.Data.DBSettingProvider;
 using static NorreLio.Palladium.Common.Tax.modTxFunctions;
-using static Palladium.ViewModels.Inventory.Core.DatabaseSettingsViewModel;
 
 using GalaSoft.MvvmLight.Messaging;
 using GalaSoft.MvvmLight.Command;
-using Palladium.ViewModels.Reports;
-using Palladium.ViewModels.CommonViewModels;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Models.SalesOrder;
 
 namespace Palladium.ViewModels
 {

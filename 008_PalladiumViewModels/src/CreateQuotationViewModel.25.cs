@@ -4,7 +4,7 @@ using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Settings.mEntEnums;
+using static NorreLio.Palladium.Common.Settings.mEntEnums;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;

@@ -3,8 +3,6 @@ using Palladium.BusinessService;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Messages;
-using Palladium.Common.Models;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;

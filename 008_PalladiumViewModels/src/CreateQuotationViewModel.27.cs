@@ -7,14 +7,12 @@ using System.Linq;
 using System.Text;
 using System.Threading.Tasks;
 using Palladium.Common;
-using Palladium.Common.BusinessLogicLayer;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Admin;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Entities.CommonEntity;
@@ -26,8 +24,6 @@ using System.Net.Mail;
 using NorreLio.Palladium.Common.Settings;
 using System.Windows.Forms;
 using Palladium.DataAccess.Repository.CRM;
-using Palladium.Reports.CS.AccountsPayable;
-using Palladium.DataAccess.Repository.TaxPackage;
 using GrapeCity.ActiveReports.Export.Pdf.Page;
 
 #endregion

@@ -7,19 +7,11 @@ namespace Palladium.ViewModels
     using System.Windows;
     using System.Windows.Input;
     using Palladium.Common.Enums;
-    using Palladium.Common.Model;
     using Palladium.Common.Shared;
-    using Palladium.Common.Utilities;
     using Palladium.CustomControls;
     using Palladium.DataAccess.Repository;
     using Palladium.Entities;
-    using Palladium.Entities.POTransfered;
     using Palladium.Model;
-    using Palladium.Model.BAL;
-    using Palladium.ViewModels.Common;
-    using Palladium.ViewModels.Common.Message;
-    using Palladium.ViewModels.Common.Validation;
-    using Palladium.ViewModels.Sales;
 
     public partial class CreateQuotationViewModel : BaseViewModel
 	{

@@ -15,8 +15,6 @@ namespace Palladium.ViewModels
     using DataAccess.Repository;
     using Common.Shared;
     using BusinessService;
-    using Common.Enum;
-    using Common.Classes;
     using Entities.CommonEntity;
 
     public partial class CreateQuotationViewModel : BaseViewModel

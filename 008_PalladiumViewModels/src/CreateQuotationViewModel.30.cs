@@ -1,15 +1,8 @@
-using Palladium.Common.Converts;
 using Palladium.Common.Enums;
-using Palladium.Common.Extension;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Repository.Anomaly;
-using Palladium.DataAccess.Repository.Common;
-using Palladium.DataAccess.Repository.RegisterOfCustomers;
-using Palladium.DataAccess.Repository.Sales;
-using Palladium.DataAccess.Repository.Stock;
 using Palladium.Entities;
 using Palladium.Reports;
 using Palladium.ViewModels.HelperClasses;

@@ -12,21 +12,13 @@ using Palladium.CustomControls;
 using GalaSoft.MvvmLight.Command;
 using Palladium.DataAccess.Repository;
 using Palladium.Reports;
-using Palladium.Reports.Reporting;
-using Palladium.ViewModels.Common.Helper;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.BusinessService;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.CommonFunction;
-using Palladium.ViewModels.Shared.Helper;
-using Palladium.BusinessService.Warehouse;
 using Newtonsoft.Json;
-using Palladium.BusinessService.AccountsReceivable;
 using System.Net.Http;
 using Palladium.Common.Shared;
-using Palladium.EmailPalladium;
-using Palladium.ViewModels.PreviewReport;
 
 
 #endregion Using Directives

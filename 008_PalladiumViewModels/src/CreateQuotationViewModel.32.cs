@@ -13,9 +13,6 @@ using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Entities.CommonEntity;
 using Palladium.Entities.Workshop;
-using Palladium.Interfaces;
-using Palladium.Reports.Process;
-using Palladium.Reports.Settings;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
 using Microsoft.Practices.ServiceLocation;
@@ -30,8 +27,6 @@ using System.Text;
 using System.Threading.Tasks;
 using System.Windows;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.ViewModels.Reports;
-using Palladium.Reports.DataModels;
 using System.Xml.Schema;
 
 #endregion

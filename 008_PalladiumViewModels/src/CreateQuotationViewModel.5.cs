@@ -7,8 +7,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Report.CS;
-using Palladium.Reports.BaseForms;
-using Palladium.ViewModels.Common;
 using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;

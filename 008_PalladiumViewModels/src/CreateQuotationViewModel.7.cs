@@ -10,18 +10,14 @@ using System.Linq;
 using System.Windows.Forms;
 using DevExpress.Xpf.Grid;
 using NorreLio.Palladium.Common.Tax;
-using Message = NorreLio.Palladium.Common.UserMessage;
-using InfoMessageUsingLang = NorreLio.Palladium.Common.Language.EN.MessageControls.EN_Info;
-using Palladium.Entities.Reports;
+using Message = Palladium.Common.UserMessage;
 using Palladium.BusinessService.HelperService;
 using NorreLio.Palladium.Common.Settings;
-using PalladiumCommonLibrary.LicencingHelper;
-using NorreLio.Palladium.Common;
-using Palladium.Common.Helpers.BuyoutCost;
+using Palladium.Common;
 
 namespace Palladium.ViewModels
 {
-    public class CreateQuotationViewModel : BaseViewModel
+    public partial class CreateQuotationViewModel : BaseViewModel
     {
         #region Event
 

@@ -4,7 +4,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.ViewModels.Base;
 using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;

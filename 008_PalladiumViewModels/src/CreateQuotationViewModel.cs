@@ -12,41 +12,23 @@ using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Messaging;
 using GrapeCity.ActiveReports.Document;
 using Newtonsoft.Json;
-using Palladium.BusinessService.Settings.mEntSettings;
-using Palladium.BusinessService.WorkflowSetting.EMail;
-using Palladium.CustomControls.Grids;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.CADHistory;
-using Palladium.DataAccess.Repository.General;
 using Palladium.DataAccess.Repository.Inventory;
-using Palladium.DataAccess.Repository.SerialAndLotNumbers;
-using Palladium.DataAccess.Repository.Workflow;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
 using Palladium.Entities.Inventory;
-using Palladium.Entities.OnSiteJobCard;
-using Palladium.Model.Entities.Interface;
-using Palladium.Model.Entities.Tax;
 using Palladium.Reports;
-using Palladium.Reports.WorkShopJobCardDravaza;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
 using Palladium.ViewModels.Inventory;
 using Palladium.ViewModels.ReportViewer;
 using Palladium.ViewModels.Workshop;
-using Palladium.ViewModels.Workshop.CreateQuotationHelperClasses;
-using NorreLio.Palladium.Common;
-using NorreLio.Palladium.Common.Cursor;
-using NorreLio.Palladium.Common.ExceptionLog;
-using NorreLio.Palladium.Common.Logs;
-using NorreLio.Palladium.Common.Settings.mEnt;
+using Palladium.Common;
 using NorreLio.Palladium.Common.Tax;
-using NorreLio.Palladium.Common.Util;
-using NorreLio.Palladium.PalladiumData.Settings;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -83,10 +65,6 @@ namespace Palladium.ViewModels
 
         int _referenceCheckEnforced;
 
-        /// <summary>
-        /// Null until an internal asset is loaded, so code reading it must handle null.
-        /// </summary>
-        public ServiceableItemsEntity InternalAssetInfo = null;
 
         string _documentTypeForeColor;
         bool _isVisibleGridColSalesPerson;

@@ -14,25 +14,16 @@ using Newtonsoft.Json;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.BusinessService.HelperService;
 using Palladium.Common;
-using Palladium.Common.CustomerErrors;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Security;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
-using Palladium.Common.Validations;
 using Palladium.CustomControls;
-using Palladium.CustomControls.Shared;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.AccountsPayable;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Administration;
 using Palladium.DataAccess.Repository.Inventory;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
-using Palladium.Model.DataTransfer.Inventory;
-using Palladium.Model.DataTransfer.Workshop;
-using Palladium.Reports.CustomerErrors;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
 using System;
@@ -46,7 +37,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Documents;
 using System.Windows.Forms;
-using PalComLibDynamicDB;
 namespace Palladium.ViewModels
 {
     public partial class CreateQuotationViewModel : BaseViewModel

@@ -25,10 +25,7 @@ using System.IO;
 using System.Drawing.Printing;
 using System.Data.SqlTypes;
 using Palladium.Reports;
-using Palladium.Common.Reports;
-using Palladium.ViewModels.Reports;
 using Microsoft.Practices.ServiceLocation;
-using Palladium.Common.Models;
 
 namespace Palladium.ViewModels
 {

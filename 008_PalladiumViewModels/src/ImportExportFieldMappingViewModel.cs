@@ -12,7 +12,6 @@ namespace Palladium.ViewModels
     using DevExpress.Spreadsheet;
     using Entities;
     using Common.Helpers;
-    using Common.EntityViewModels;
     using Common.Shared;
 
     /// <summary>

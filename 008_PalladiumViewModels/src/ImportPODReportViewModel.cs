@@ -6,7 +6,7 @@ using System.Windows;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
 using Palladium.Common.Helpers;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.AccountsReceivable;

@@ -11,14 +11,12 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using GalaSoft.MvvmLight;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.Common.Helpers.BarChartCollection;
 using Palladium.Entities.AccountsPayable;
 using System.Windows;
-using NorreLio.PAlladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities.Sales;
 using Palladium.Reports;
-using NorreLio.Palladium.ReportCS;
 using System.Windows;
 namespace Palladium.ViewModels
 {

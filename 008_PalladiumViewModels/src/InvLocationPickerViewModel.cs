@@ -1,7 +1,6 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.CommonDB;
 using Palladium.DataAccess.Repository.Inventory;
 using Palladium.Entities;
 using NorreLio.Palladium.Common.Settings;

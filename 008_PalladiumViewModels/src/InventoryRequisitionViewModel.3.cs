@@ -3,7 +3,7 @@ using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
@@ -15,7 +15,6 @@ using System.Data;
 using System.Linq;
 using System.Windows;
 using Palladium.Common.Shared;
-using Palladium.ViewModels.View_Models.Common;
 
 namespace Palladium.ViewModels
 {

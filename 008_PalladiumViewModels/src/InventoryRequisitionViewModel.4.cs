@@ -1,6 +1,5 @@
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
-using Palladium.ViewModels.ViewModel.WorkshopWIPDocs.MiscWIPDocs;
 using Palladium.CustomControls;
 using System;
 using System.Linq;
@@ -10,7 +9,6 @@ using System.Collections.ObjectModel;
 using Palladium.Common.Enums;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Reports.ViewModel;
 
 namespace Palladium.ViewModels
 {

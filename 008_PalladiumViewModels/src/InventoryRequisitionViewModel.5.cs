@@ -3,7 +3,6 @@ using System.Threading.Tasks;
 using System.Windows.Forms;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Interface.WorkShop;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
@@ -12,7 +11,6 @@ using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Reports;
 using System;
-using ME = Palladium.Common.Message.Extension;
 
 namespace Palladium.ViewModels
 {

@@ -16,19 +16,14 @@ using Palladium.Common;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.BusinessService.Business;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.ViewModels.AccountsReceivable.Sales;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.DataAccess.Repository.Terminal;
 
-using NorreLio.Palladium.DataAccess.Repository.GaussPoint;
 
-using Palladium.BusinessService.Business.GaussPoint;
 using Palladium.BusinessService;
 
 namespace Palladium.ViewModels

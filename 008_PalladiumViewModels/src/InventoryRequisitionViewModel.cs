@@ -18,8 +18,6 @@ using Palladium.ViewModels.HelperClasses;
 using System.Collections.ObjectModel;
 using GrapeCity.ActiveReports;
 using System.Windows.Forms;
-using Palladium.Report.HelperClasses;
-using Palladium.Report.Workshop;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using System.Data.SqlClient;
 using System.Data;

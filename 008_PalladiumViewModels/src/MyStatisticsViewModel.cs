@@ -1,6 +1,5 @@
 using Palladium.DataAccess.Repository.CommonAccess;
 using Palladium.Entities;
-using Palladium.Entities.Common;
 using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;

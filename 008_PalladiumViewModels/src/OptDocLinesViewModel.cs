@@ -5,10 +5,8 @@ namespace Palladium.ViewModels
     using System.Data;
     using System.Linq;
     using System.Windows.Forms;
-    using Common.DataObjects;
     using Common.Enums;
     using Common.Helpers;
-    using Common.Settings;
     using Common.Shared;
     using CustomControls;
     using DataAccess.Repository;

@@ -1,5 +1,4 @@
 using GalaSoft.MvvmLight.CommandWpf;
-using Palladium.BusinessService.FileBrowserServices;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;

@@ -1,6 +1,5 @@
 #region USING DIRECTIVES
 using Palladium.CustomControls;
-using Palladium.DataAccess.Interface;
 using Palladium.Entities;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Shared;

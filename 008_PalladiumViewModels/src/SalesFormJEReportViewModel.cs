@@ -5,7 +5,7 @@ using GrapeCity.ActiveReports;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.Model;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;

@@ -4,7 +4,6 @@ using System.Linq;
 using System.Windows;
 using GalaSoft.MvvmLight.Command;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Interface;
 using Palladium.Entities;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Shared;

@@ -18,7 +18,7 @@ namespace Palladium.ViewModels
     using System.Threading.Tasks;
     using Common.Helpers;
     using Common.Shared;
-    using ViewModels.HelperClasses;
+    using Palladium.ViewModels.HelperClasses;
     using Common.Enums;
     using Common;
 

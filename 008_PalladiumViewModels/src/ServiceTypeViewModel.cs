@@ -4,21 +4,13 @@ using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Threading;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.CustomControls.Login;
-using Palladium.CustomControls.MessageBoxUC;
-using Palladium.DataAccess.Repository.Company;
 using Palladium.DataAccess.Repository.Warehouse;
 using Palladium.Entities;
-using Palladium.Entities.Common;
-using Palladium.Entities.Company;
-using Palladium.Entities.Warehouse;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows;
-using PallComLib.DataBase;
 using Palladium.Common;
-using PallComLib.GlobalAccess;
 
 #endregion
 

@@ -2,9 +2,7 @@
 
 using GalaSoft.MvvmLight.Command;
 using Palladium.Common.Enums;
-using Palladium.Common.Extensions.Shared;
 using Palladium.Common.Helpers;
-using Palladium.Common.Helpers.ApplicationLicence;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;

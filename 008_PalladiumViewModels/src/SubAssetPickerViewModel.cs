@@ -13,8 +13,6 @@ using System.Collections.ObjectModel;
 using System.Linq;
 using Palladium.Common.Shared;
 using Palladium.Reports;
-using Palladium.Common.DB;
-using PallComLibSt;
 using Palladium.ViewModels.HelperClasses;
 using System.Data.SqlClient;
 using Palladium.Common.Enums;

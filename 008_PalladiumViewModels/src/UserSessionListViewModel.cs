@@ -7,7 +7,6 @@ using System.Collections.Generic;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Enums;
 using Palladium.DataAccess.Repository;
-using Palladium.BusinessService.POS;
 using GalaSoft.MvvmLight.Command;
 
 namespace Palladium.ViewModels

@@ -5,7 +5,6 @@ using System.Windows;
 using GalaSoft.MvvmLight.Command;
 
 using Palladium.DataAccess.Repository;
-using Palladium.Entities.Common;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Common;
 using Palladium.Entities;

@@ -1,6 +1,5 @@
 using GalaSoft.MvvmLight.Command;
 using Palladium.BusinessService;
-using Palladium.BusinessService.Warehouse;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

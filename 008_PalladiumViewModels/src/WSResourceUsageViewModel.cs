@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Collections.ObjectModel;
 using GalaSoft.MvvmLight;
-using PallComLibSt;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;

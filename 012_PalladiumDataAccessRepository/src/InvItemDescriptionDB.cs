@@ -1,4 +1,5 @@
 using Palladium.BusinessService;
+using Palladium.Common;
 using Palladium.Common.Services;
 using Palladium.Entities;
 using System;

@@ -1,13 +1,10 @@
 using Palladium.Common;
-using Palladium.Common.Ab_Class_Library;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Helpers.ExportHelper;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
-using Palladium.Model.AccountsReceivable.CustomerCategories;
 using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;

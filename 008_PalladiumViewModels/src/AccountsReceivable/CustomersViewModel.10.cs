@@ -33,7 +33,7 @@ namespace Palladium.ViewModels.AccountsReceivable
     using Palladium.ViewModels.HelperClasses;
     using DataRow = System.Data.DataRow;
 
-    public class CustomersViewModel : BaseViewModel
+    public partial class CustomersViewModel : BaseViewModel
     { 
     /// <summary>
     /// Loads every lookup list first and then the selected customer's record, so each stored value

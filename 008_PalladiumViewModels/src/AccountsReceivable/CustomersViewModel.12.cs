@@ -1,23 +1,15 @@
 using DevExpress.Mvvm;
 using DevExpress.Xpf.Editors;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
-using NorreLio.Palladium.BusinessObjects;
-using NorreLio.Palladium.BusinessObjects.EventArguments;
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
 using System.Windows;
-using mCustomers = NorreLio.Palladium.BusinessObjects.AccountsReceivable.Customers;
-using mCustomersPartnerAgent = NorreLio.Palladium.BusinessObjects.AccountsReceivable.CustomersPartnerAgent;
 using mDataTable = NorreLio.Palladium.Common.Settings.mDataTable;
-using mFollowUpNotesHistory = NorreLio.Palladium.BusinessObjects.AccountsReceivable.FollowUpNotesHistory;
-using mSecurity = NorreLio.Palladium.BusinessObjects.System.Security;
-using mSecurityDrilldown = NorreLio.Palladium.BusinessObjects.System.SecurityDrilldown;
-using mSettingsData = NorreLio.Palladium.BusinessObjects.AccountsReceivable.SettingsData;
 using mSysFunctions = NorreLio.Palladium.Common.Settings.mSysFunctions;
 
 namespace Palladium.ViewModels.AccountsReceivable
@@ -37,15 +29,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 				var vm = (CustomersViewModel)d;
 				vm.IsFixedChecked_Changed();
 			}));
-		/// <summary>
-		/// Gets or sets the IsFixedChecked property.  This dependency property 
-		/// indicates If price by matrix.
-		/// </summary>
-		public bool IsFixedChecked
-		{
-			get { return (bool)GetValue(IsFixedCheckedProperty); }
-			set { SetValue(IsFixedCheckedProperty, value); }
-		}
+
 		/// <summary>
 		/// Handles changes to the IsFixedChecked property.
 		/// </summary>
@@ -212,14 +196,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 				var vm = (CustomersViewModel)d;
 				vm.SalesHistoryEntity_Changed();
 			}));
-		/// <summary>
-		/// Gets or sets the SalesHistoryEntityProperty for ListBox property.
-		/// </summary>
-		public List<CustomerInvoice> SalesHistoryEntity
-		{
-			get { return (List<CustomerInvoice>)GetValue(SalesHistoryEntityProperty); }
-			set { SetValue(SalesHistoryEntityProperty, value); }
-		}
+
 		/// <summary>
 		/// Handles changes to the SalesHistoryEntity property.
 		/// </summary>

@@ -1,12 +1,5 @@
 using Microsoft.Practices.ServiceLocation;
 using Palladium.Common;
-using Palladium.Entities.EmailService.Inbox;
-using Palladium.Model.FileIO;
-using Palladium.Reports.AccountsPayable;
-using Palladium.Reports.AccountsReceivable;
-using Palladium.ViewModels.BusinessLogic.AccountsReceivable;
-using PallComLib;
-using PallComLibSt;
 using System;
 using System.Net.Http;
 using System.Windows;

@@ -6,17 +6,12 @@ using GalaSoft.MvvmLight.CommandWpf;
 using GalaSoft.MvvmLight.Views;
 using GalaSoft.MvvmLight.Messaging;
 
-using Academy32;
 using Palladium.CustomControls;
-using Palladium.Messages;
-using Palladium.Models.AccountsReceivable;
-using Palladium.Utility;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.Reports;
 using Microsoft.Practices.ServiceLocation;
 using DevExpress.Xpf.Grid;
-using Palladium.Handlers.AccountsReceivable;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

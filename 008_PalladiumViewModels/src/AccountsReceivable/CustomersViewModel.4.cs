@@ -7,15 +7,9 @@ using System.Windows;
 using GalaSoft.MvvmLight.Messaging;
 using Palladium.Common.Constants;
 using Palladium.Common;
-using Palladium.BusinessService.Tasks.AccountsReceivable;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Scripting;
-using Palladium.BusinessService.LicenceModel;
-using Palladium.Common.Helpers.SinglePrinting;
 using Microsoft.VisualBasic.FileIO;
-using Palladium.Common.Helpers.BarChartCollection;
-using Palladium.Common.Helpers.Email;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
@@ -255,7 +249,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isPreviousEnable;
         public bool IsPreviousEnable
         {
             get
@@ -269,7 +262,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isNextEnable;
         public bool IsNextEnable
 
         {
@@ -284,7 +276,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isAddAnotherEnable;
         public bool IsAddAnotherEnable
         {
             get
@@ -415,7 +406,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isFixedChecked;
         public bool IsFixedChecked
         {
             get
@@ -663,7 +653,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isProvinceLabelVisible;
         public bool IsProvinceLabelVisible
         {
             get
@@ -676,10 +665,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                 RaisePropertyChanged(() => IsProvinceLabelVisible);
             }
         }
-        #endregion
 
+        #endregion
         #region Sales History Tasks
-        private string _invoiceDocNumber;
         public string InvoiceDocNumber
         {
 
@@ -828,7 +816,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 RaisePropertyChanged(() => EmailInvoiceText);
             }
         }
-        private bool _isChkBackordersAllow;
+
         public bool IsChkBackordersAllow
         {
             get
@@ -914,7 +902,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isCurrencyGrpboxEnable;
         public bool IsCurrencyGrpboxEnable
         {
             get
@@ -988,7 +975,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isLinkedCustomerTabVisible;
         public bool IsLinkedCustomerTabVisible
         {
             get
@@ -1002,7 +988,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isHistoryTabVisible;
         public bool IsHistoryTabVisible
         {
             get
@@ -1131,7 +1116,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isCurrencyComboEnable;
         public bool IsCurrencyComboEnable
         {
             get
@@ -1158,7 +1142,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 RaisePropertyChanged(() => IsExcludeFromCommission);
             }
         }
-        private string _cellNoMask;
+
         public string CellNoMask
         {
             get
@@ -1172,7 +1156,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private string _faxNoMask;
         public string FaxNoMask
         {
             get
@@ -1200,7 +1183,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private string _customerNumberMask;
         /// <summary>
         /// Customer Number Mask to assign
         /// </summary>
@@ -1220,7 +1202,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private string _customerNumberMaskType;
         public string CustomerNumberMaskType
         {
             get

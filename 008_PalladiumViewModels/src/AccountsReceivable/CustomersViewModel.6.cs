@@ -11,13 +11,10 @@ using System.Windows;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
 using GalaSoft.MvvmLight.CommandWpf;
-using static Palladium.ViewModels.CommonFunctions.CommonFunctions;
-using Palladium.ViewModels.Utilities;
 using Palladium.Common.Helpers;
 using GalaSoft.MvvmLight.Messaging;
 using Palladium.Common.Constants;
 using System.Windows.Threading;
-using Palladium.HelperClasses;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

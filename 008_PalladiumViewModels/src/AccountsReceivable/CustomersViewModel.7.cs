@@ -1,17 +1,12 @@
 using NorreLio.Palladium.Common.Settings;
-using Palladium.Common.Filters;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Helpers;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
-using Palladium.Entities.Comparers;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Enums;
-using Palladium.Model.Enums;
 using Palladium.BusinessService;
-using Palladium.Entities.Helper;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -20,17 +15,13 @@ using System.IO;
 using System.Linq;
 using System.Windows;
 using System.Windows.Forms;
-using Palladium.ViewModels.Common;
 using System.Threading.Tasks;
 using Palladium.Common.Enums;
-using Palladium.Common.Notifications;
-using Palladium.BusinessService.Services.Database;
-using Palladium.BusinessService.Services.File;
 
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
-    public class CustomersViewModel : BaseViewModel
+    public partial class CustomersViewModel : BaseViewModel
     {
         public void LoadComboboxes()
         {

@@ -1,11 +1,8 @@
 using Palladium.BusinessService;
-using Palladium.BusinessService.Events;
 using Palladium.Common.Enums;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.Models;
 using Palladium.ViewModels.ControlPanel;
-using PallComLibSt;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -1,26 +1,18 @@
 using System;
 using System.Collections.ObjectModel;
 using System.Windows;
-using Palladium.BusinessService.AccountsReceivable;
-using Palladium.BusinessService.ApplicationUtility;
 using Palladium.Entities;
 using Palladium.Reports;
 using DevExpress.Xpf.Editors.Validation;
 using GalaSoft.MvvmLight.Command;
-using PallComLibSt;
 using Palladium.Common.Enums;
 using Palladium.Common;
-using Palladium.BusinessService.System_Security;
 using DevExpress.Xpf.Grid;
 using System.Windows.Threading;
 using DevExpress.Xpf.Editors;
 using System.Windows.Controls;
 using GrapeCity.ActiveReports.Export.Pdf.Section;
-using Palladium.BusinessService.MasterChart;
-using Palladium.BusinessService.BusinessPartnerTools;
 using GalaSoft.MvvmLight.Threading;
-using Palladium.BusinessService.TableMtc;
-using Palladium.BusinessService.LocalHistory;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
@@ -468,14 +460,12 @@ namespace Palladium.ViewModels.AccountsReceivable
             set { _lastUpdatedLabel = value; RaisePropertyChanged(() => LastUpdatedLabel); }
         }
 
-        private DateTime _sinceDate;
         public DateTime SinceDate
         {
             get { return _sinceDate; }
             set { _sinceDate = value; RaisePropertyChanged(() => SinceDate); }
         }
 
-        private bool _isNationalAccountVisible;
         public bool IsNationalAccountVisible
         {
             get { return _isNationalAccountVisible; }
@@ -536,7 +526,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             set { if (_customerNumber == value) { return; }_customerNumber = value; RaisePropertyChanged(() => CustomerNumber);ValidationProcess(); }
         }
 
-        private bool _isCustomerNumberVisible;
         public bool IsCustomerNumberVisible
         {
             get { return _isCustomerNumberVisible; }
@@ -550,7 +539,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             set { _isCustomerNameVisible = value; RaisePropertyChanged(() => IsCustomerNameVisible); }
         }
 
-        private bool _isCustomerNumberEnable;
         public bool IsCustomerNumberEnable
         {
             get { return _isCustomerNumberEnable; }

@@ -8,18 +8,17 @@ using System.Threading.Tasks;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document;
 using GrapeCity.ActiveReports.Expressions;
-using NorreLio.Palladium.Common.Helpers;
+using Palladium.Common.Helpers;
 using System.Linq;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Shared;
+using Palladium.Common.Shared;
 using Palladium.Entities;
 using GrapeCity.ActiveReports.Export.Pdf.Section;
 using System.Windows.Forms;
 using Palladium.DataAccess.Repository;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
-using Palladium.Entities.Repository;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -4,24 +4,16 @@ using System.Collections.ObjectModel;
 using System.Data;
 using System.Linq;
 using System.Windows.Forms;
-using PalComLib;
-using Palladium.ViewModels.CommonEditors;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Interfaces;
 using Palladium.Entities;
-using Palladium.Common.Language;
-using Palladium.Common.Validate;
-using Palladium.Common.Settings;
-using Palladium.Common.General;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
-using Palladium.Common.Pacel;
 using Palladium.Common;
 
 using Palladium.Reports;
 
 using Palladium.DataAccess.Repository.AccountsReceivable;
 
-using Palladium.Model.AccountsReceivable.Batch;
 
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
@@ -33,13 +25,6 @@ using GalaSoft.MvvmLight.Ioc;
 using Palladium.ViewModels.ReportViewer;
 
 using Palladium.ViewModels.HelperClasses;
-using Palladium.CustomControls.Controls.CustomControlsHelpers;
-using PalComLibSt.Validate;
-using Palladium.Model.AccountsReceivable;
-using Palladium.ViewModels.Controls;
-using Palladium.CustomControls.Controls.CustomControlsHelpers.DataGridHelper;
-using Palladium.Common.ExtensionMethods;
-using Palladium.BusinessModel.ReportLogoModel;
 using Microsoft.Win32;
 using Palladium.ViewModels.AccountsReceivable;
 

@@ -9,7 +9,6 @@ using Palladium.Common;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Common.Helpers;
-using Palladium.Common.Extensions;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;

@@ -7,8 +7,7 @@ using System.Drawing;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Common.Tax;
-using Palladium.Common.Validations;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.ControlPanel;
@@ -16,11 +15,9 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.ControlPanel;
 using Palladium.Report;
-using PallComLibSt;
 using StaticHelper = Palladium.Common.Helpers.StaticHelper;
 using System.Windows.Forms;
 using GalaSoft.MvvmLight.Command;
-using Palladium.Entities.Tax;
 using NorreLio.Palladium.Common.Tax;
 using Keys = System.Windows.Forms.Keys;
 using MessageBox = System.Windows.Forms.MessageBox;
@@ -28,7 +25,6 @@ using CorrectDecimal = Palladium.Common.Helpers.CorrectDecimal;
 using Panel = System.Windows.Forms.Panel;
 using Point = System.Drawing.Point;
 using Size = System.Drawing.Size;
-using NorreLio.PalladiumLogging;
 
 
 #endregion

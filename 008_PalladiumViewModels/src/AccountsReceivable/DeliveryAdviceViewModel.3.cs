@@ -9,17 +9,10 @@ using Palladium.Common.Shared;
 using System.Windows.Forms;
 using Palladium.Entities;
 using Palladium.CustomControls;
-using Palladium.Common.Enums.Post;
-using Palladium.Entities.BackgroundPosting;
 using Palladium.Reports;
-using Palladium.DataAccess.Repository.InventoryControl;
-using ActiveReportServices;
 using GrapeCity.ActiveReports.Document;
-using Palladium.Reports.Classes;
-using Palladium.Entities.Reports;
 using Palladium.Common;
 using Newtonsoft.Json;
-using PallComLibSt;
 using System.Net.Http;
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -1,14 +1,10 @@
 using Microsoft.Practices.ServiceLocation;
 using Palladium.BusinessLayer.BusinessClass.CommonAccess;
-using Palladium.BusinessService.Services.Sales;
-using Palladium.BusinessService.Util.Deserialization;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.Common;
 using Palladium.Report.CS;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.ARTS;
 using OpenPop.Mime.Header;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
@@ -22,11 +18,10 @@ using System.Runtime.Serialization;
 using System.Threading.Tasks;
 using System.Windows;
 using Palladium.Entities.AccountsPayable;
-using Palladium.Entities.Models;
 using System.Web.UI;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -6,8 +6,6 @@ using Palladium.DataAccess.Repository;
 using System.Threading.Tasks;
 using System.Collections.ObjectModel;
 using Palladium.Entities;
-using Palladium.BusinessService.ClassLibraryCommon;
-using Palladium.Common.Serialization;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;

@@ -8,12 +8,8 @@ using System.Linq;
 using System.Windows;
 using system = System;
 using Conf = Palladium.Common;
-using PallComLib;
 using System.Windows.Controls;
-using PallComLib.CG;
 using Palladium.CustomControls;
-using Palladium.ViewModels.KanbanViewModels;
-using KanbanDataLayer;
 using Palladium.Common.Enums;
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -8,7 +8,7 @@ using System.Windows.Documents;
 using Microsoft.Practices.ServiceLocation;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
@@ -17,7 +17,7 @@ using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using DevExpress.Xpf.Core;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

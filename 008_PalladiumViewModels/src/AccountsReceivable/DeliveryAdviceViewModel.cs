@@ -5,7 +5,6 @@ using System.Collections.ObjectModel;
 using Palladium.Entities;
 using Palladium.Common.Enums;
 using Palladium.DataAccess.Repository;
-using Palladium.ViewModels.Converter;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities.AccountsReceivable;

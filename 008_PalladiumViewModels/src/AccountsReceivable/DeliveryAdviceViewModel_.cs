@@ -1,16 +1,14 @@
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.BusinessService;
-using Palladium.Common.Adapters;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Model;
 using Palladium.ViewModels.HelperClasses;
-using PallComLibSt.Objects;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

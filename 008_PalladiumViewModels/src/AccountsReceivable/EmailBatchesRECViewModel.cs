@@ -14,7 +14,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.ReportViewer;
-using PallComLibSt;
 using System;
 using System.Collections.Generic;
 using System.Data;

@@ -12,14 +12,12 @@ using Palladium.Entities.AccountsReceivable;
 using DevExpress.DataProcessing.InMemoryDataProcessor;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
-using Palladium.Common.Tax;
+using NorreLio.Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Repository.AccountsPayable;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.Common.Currency;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -6,37 +6,19 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Runtime.CompilerServices;
-using E221B_BusinessService.Accounting;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
 using
 GalaSoft.MvvmLight.CommandWpf;
-using Palladium.BusinessService.Soa;
-using Palladium.BusinessService.ReportService;
 using Palladium.Common.Enums;
-using Palladium.Common.Exceptions;
-using Palladium.Common.Interface;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
-using Palladium.CustomControls.Utility;
 using Palladium.Entities;
-using Palladium.CustomControls.LookupButtonEdit;
-using Palladium.DataAccess.Proxy;
 using Palladium.DataAccess.Repository;
-using Palladium.ViewModels.Scheduler.Inventory;
-using Palladium.ViewModels.Foundation.Inventory;
-using Palladium.ViewModels.Foundation.Locations;
-using Palladium.BusinessService.Venders;
-using Palladium.BusinessService.Customers;
-using Palladium.BusinessService.VendorPO;
 using Palladium.Common;
-using Palladium.BusinessService.Core;
-using Palladium.BusinessService.Taxes;
-using PallComLibTx;
 using Microsoft.VisualBasic;
 using System.Windows.Forms;
-using Palladium.BusinessService.Report;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -6,66 +6,17 @@ using System.Windows.Threading;
 using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Messaging;
 using Palladium.BusinessService;
-using Palladium.BusinessService.AccountsReceivable.ARBO;
 using Palladium.Common;
-using Palladium.Common.clAddress;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Payments.API;
-using Palladium.Common.Shipping.API;
-using Palladium.Common.Shipping.API.EShipper;
 using Palladium.CustomControls;
-using Palladium.CustomControls.Controls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.AccountsReceivable.ARBO;
-using Palladium.Entities.OvernightShipment;
-using Palladium.Entities.Payment;
-using Palladium.Entities.RMA;
-using Palladium.Model.AccountsReceivable;
-using Palladium.Model.API;
-using Palladium.Model.API.CRM.SalesForce;
-using Palladium.Model.Api;
-using Palladium.Model.CustomerAdminConsoleModel;
-using Palladium.Model.Model;
-using Palladium.Reports.ARBOAccountsReceivable;
-using Palladium.Reports.AccountsReceivable;
-using Palladium.Reports.AccountsReceivable._ReportModels;
-using Palladium.Reports.Accounting;
-using Palladium.ViewModels.AccountsReceivable.ARBO;
-using Palladium.ViewModels.AccountsReceivable.ARBO.Popups;
-using Palladium.ViewModels.Common;
-using Palladium.ViewModels.Common.Popups;
-using Palladium.ViewModels.Common.clAddress;
-using Palladium.ViewModels.Common.clLocateWarehouse;
-using Palladium.ViewModels.CustomerAdminConsoleModel;
-using Palladium.ViewModels.CustomerAdminConsoleModel.Popups;
-using Palladium.ViewModels.Notifications;
-using Palladium.ViewModels.Purchasing;
-using Palladium.ViewModels.Purchasing.API;
-using Palladium.ViewModels.Purchasing.API.ReceivingDocumentProcessing;
-using PallComLibSt;
 using NorreLio.Palladium.Common.Tax;
 using Newtonsoft.Json;
 using System.Net.Mail;
-using Palladium.Model.AccountsReceivable.API.ProTrack;
-using Palladium.Entities.AccountsReceivable.API.ProTrack;
-using Palladium.Common.Api.SalesForce;
-using Palladium.Model.API.CRM;
 using DevExpress.Mvvm.UI;
-using Palladium.ViewModels.HedgeTechBackOffice;
-using Palladium.ViewModels.AccountsReceivable.ARRA;
-using Palladium.ViewModels.AccountsReceivable.RODA.Popups;
-using Palladium.ViewModels.CustomerAdminConsoleModel.SalesForceProcessing;
-using Palladium.Model.KnowledgeArticles;
-using Palladium.ViewModels.Common.KnowledgeArticles;
-using Palladium.Reports.KnowledgeArticles;
 using Path = System.IO.Path;
-using NorreLio.Palladium.Common.Payment;
-using Palladium.Entities.TechSupport;
-using Palladium.Entities.Communication;
-using Palladium.ViewModels.AccountsReceivable.RMA;
-using Palladium.ViewModels.AccountsReceivable.Popups;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
@@ -91,7 +42,6 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public delegate void DlgtOpenFileBrowserForm(FileBrowserTransactionTypes transType, string tempGuid);
 
-        public delegate void DlgtGetIndexOfCell();
 
         /// <summary>
         /// The inventory picker view model is passed in so the caller can read the picked items
@@ -168,7 +118,6 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public delegate void DlgtOpenPurchaseForm();
 
-        public delegate void DlgtHideSalesGridRow();
 
         public delegate bool DlgtOpenAuthorization(AuthorizationViewModel authorizationViewModel);
 

@@ -1,20 +1,8 @@
 using DevExpress.Spreadsheet;
 using Newtonsoft.Json;
-using Palladium.BusinessService.AccountsReceivable.FreehandQuote;
-using Palladium.BusinessService.AccountsReceivable.ShipAddress;
-using Palladium.BusinessService.GeneralLedger.Department;
-using Palladium.BusinessService.Inventory.InventoryGroup.Commands;
-using Palladium.BusinessService.Inventory.InventoryGroup.Queries;
-using Palladium.BusinessService.Inventory.WareHouse.Queries;
-using Palladium.BusinessService.Setup.BaseCurrency;
-using Palladium.BusinessService.Setup.Contract.Commands;
 using Palladium.Common;
 using Palladium.Common.Shared;
-using Palladium.Common.Utility;
 using Palladium.Entities;
-using PallComLibDB;
-using PallComLibSt;
-using PallComLibTx;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -26,12 +14,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class FreehandQuotesViewModel : BaseViewModel
     {
+
         #region Properties
-        /// <summary>
-        /// Backing field for DocumentDate; the setter runs the date-change logic before it
-        /// notifies.
-        /// </summary>
-        private DateTime _documentDate;
         /// <summary>
         /// The equality check returns early, so assigning the current date again neither reruns
         /// DocDateChanged nor raises a notification. DocDateChanged runs before
@@ -52,11 +36,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// MinDocumentDate and MaxDocumentDate are exposed for the view to bound the document date
-        /// picker; their setters do no checks of their own.
-        /// </summary>
-        private DateTime _minDocumentDate;
         public DateTime MinDocumentDate
         {
             get => _minDocumentDate;
@@ -67,7 +46,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private DateTime _maxDocumentDate;
         public DateTime MaxDocumentDate
         {
             get => _maxDocumentDate;
@@ -78,11 +56,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// MinRequiredDate and MaxRequiredDate are exposed for the view to bound the required date
-        /// picker; like the document limits, they are stored as given.
-        /// </summary>
-        private DateTime _minRequiredDate;
         public DateTime MinRequiredDate
         {
             get => _minRequiredDate;
@@ -93,7 +66,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private DateTime _maxRequiredDate;
         public DateTime MaxRequiredDate
         {
             get => _maxRequiredDate;
@@ -104,7 +76,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _total;
         public decimal Total
         {
             get => _total;
@@ -115,7 +86,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _totalCost;
         public decimal TotalCost
         {
             get => _totalCost;
@@ -126,7 +96,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _totalMarkup;
         public decimal TotalMarkup
         {
             get => _totalMarkup;
@@ -137,11 +106,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// Unlike most properties here, SubTotal has no equality check. SubTotalValueChanged runs
-        /// on every assignment, even when the value is unchanged.
-        /// </summary>
-        private decimal _subTotal;
         public decimal SubTotal
         {
             get => _subTotal;
@@ -155,10 +119,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// Setting the discount percentage triggers a full recalculation of totals.
-        /// </summary>
-        private decimal _discountPercent;
         public decimal DiscountPercent
         {
             get => _discountPercent;
@@ -175,11 +135,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// Discount, VAT and DiscountVAT are plain stored values with no recalculation in their
-        /// setters; totals logic elsewhere assigns them.
-        /// </summary>
-        private decimal _discount;
         public decimal Discount
         {
             get => _discount;
@@ -190,7 +145,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _vat;
         public decimal VAT
         {
             get => _vat;
@@ -201,7 +155,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _discountVAT;
         public decimal DiscountVAT
         {
             get => _discountVAT;
@@ -212,11 +165,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// Weight, Volumetric and DeliveryCost only store and notify; no delivery cost is derived
-        /// inside these setters.
-        /// </summary>
-        private decimal _weight;
         public decimal Weight
         {
             get => _weight;
@@ -227,7 +175,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _volumetric;
         public decimal Volumetric
         {
             get => _volumetric;
@@ -238,7 +185,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _deliveryCost;
         public decimal DeliveryCost
         {
             get => _deliveryCost;
@@ -249,7 +195,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private decimal _matrixSubTotal;
         public decimal MatrixSubTotal
         {
             get => _matrixSubTotal;
@@ -260,7 +205,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private List<string> _documentFormList;
         public List<string> DocumentFormList
         {
             get => _documentFormList;
@@ -271,7 +215,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDepartmentEnabled;
         public bool IsDepartmentEnabled
         {
             get => _isDepartmentEnabled;
@@ -282,7 +225,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isCurrencyEnabled;
         public bool IsCurrencyEnabled
         {
             get => _isCurrencyEnabled;
@@ -293,7 +235,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isExchangeSpinEditEnabled;
         public bool IsExchangeSpinEditEnabled
         {
             get => _isExchangeSpinEditEnabled;
@@ -304,7 +245,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isExchangeEnabled;
         public bool IsExchangeEnabled
         {
             get => _isExchangeEnabled;
@@ -315,7 +255,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isExchangeBtnEnabled;
         public bool IsExchangeBtnEnabled
         {
             get => _isExchangeBtnEnabled;
@@ -326,7 +265,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isExchangeVisible;
         public bool IsExchangeVisible
         {
             get => _isExchangeVisible;
@@ -337,7 +275,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDepartmentVisible;
         public bool IsDepartmentVisible
         {
             get => _isDepartmentVisible;
@@ -348,7 +285,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isVisibleGridColSalesName;
         public bool IsVisibleGridColSalesName
         {
             get => _isVisibleGridColSalesName;
@@ -359,7 +295,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isCurrencyVisible;
         public bool IsCurrencyVisible
         {
             get => _isCurrencyVisible;
@@ -370,7 +305,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDocumentFormVisible;
         public bool IsDocumentFormVisible
         {
             get => _isDocumentFormVisible;
@@ -381,7 +315,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDocumentFormComboBoxVisible;
         public bool IsDocumentFormComboBoxVisible
         {
             get => _isDocumentFormComboBoxVisible;
@@ -392,7 +325,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDeliverMethodEnabled;
         public bool IsDeliverMethodEnabled
         {
             get => _isDeliverMethodEnabled;
@@ -403,7 +335,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isWeightBtnEnabled;
         public bool IsWeightBtnEnabled
         {
             get => _isWeightBtnEnabled;
@@ -414,7 +345,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isWeightEnabled;
         public bool IsWeightEnabled
         {
             get => _isWeightEnabled;
@@ -425,7 +355,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isVolumetricEnabled;
         public bool IsVolumetricEnabled
         {
             get => _isVolumetricEnabled;
@@ -436,7 +365,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isCustomerSearchEnabled;
         public bool IsCustomerSearchEnabled
         {
             get => _isCustomerSearchEnabled;
@@ -447,7 +375,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDeliveryLocationEnabled;
         public bool IsDeliveryLocationEnabled
         {
             get => _isDeliveryLocationEnabled;
@@ -458,7 +385,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isTermsEnabled;
         public bool IsTermsEnabled
         {
             get => _isTermsEnabled;
@@ -469,7 +395,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isReferenceReadOnly;
         public bool IsReferenceReadOnly
         {
             get => _isReferenceReadOnly;
@@ -480,7 +405,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isShipDescriptionReadOnly;
         public bool IsShipDescriptionReadOnly
         {
             get => _isShipDescriptionReadOnly;
@@ -491,7 +415,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isCustDescReadOnly;
         public bool IsCustDescReadOnly
         {
             get => _isCustDescReadOnly;
@@ -502,7 +425,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isFieldEnabled;
         public bool IsFieldEnabled
         {
             get => _isFieldEnabled;
@@ -513,7 +435,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isNotesReadOnly;
         public bool IsNotesReadOnly
         {
             get => _isNotesReadOnly;
@@ -524,7 +445,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isAddInfoReadOnly;
         public bool IsAddInfoReadOnly
         {
             get => _isAddInfoReadOnly;
@@ -535,11 +455,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// IsRecordEnabled reacts only to a real change. Setting the same value again skips both
-        /// the notification and RecordEnabled.
-        /// </summary>
-        private bool _isRecordEnabled;
         public bool IsRecordEnabled
         {
             get => _isRecordEnabled;
@@ -553,7 +468,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isContainerEnabled;
         public bool IsContainerEnabled
         {
             get => _isContainerEnabled;
@@ -564,7 +478,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isAdjustEnabled;
         public bool IsAdjustEnabled
         {
             get => _isAdjustEnabled;
@@ -575,7 +488,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isOptionalEnabled;
         public bool IsOptionalEnabled
         {
             get => _isOptionalEnabled;
@@ -586,7 +498,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isTransferAREnabled;
         public bool IsTransferAREnabled
         {
             get => _isTransferAREnabled;
@@ -597,7 +508,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isConvertAPEnabled;
         public bool IsConvertAPEnabled
         {
             get => _isConvertAPEnabled;
@@ -608,7 +518,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isRemoveEnabled;
         public bool IsRemoveEnabled
         {
             get => _isRemoveEnabled;
@@ -619,7 +528,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDiscountPercEnabled;
         public bool IsDiscountPercEnabled
         {
             get => _isDiscountPercEnabled;
@@ -645,7 +553,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isApproveVisible;
         public bool IsApproveVisible
         {
             get => _isApproveVisible;
@@ -656,7 +563,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDeclineVisible;
         public bool IsDeclineVisible
         {
             get => _isDeclineVisible;
@@ -667,7 +573,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDocDateEnabled;
         public bool IsDocDateEnabled
         {
             get => _isDocDateEnabled;
@@ -678,7 +583,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isReqDateEnabled;
         public bool IsReqDateEnabled
         {
             get => _isReqDateEnabled;
@@ -689,7 +593,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isSalesPersonEnabled;
         public bool IsSalesPersonEnabled
         {
             get => _isSalesPersonEnabled;
@@ -700,7 +603,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isStatusTypeEnabled;
         public bool IsStatusTypeEnabled
         {
             get => _isStatusTypeEnabled;
@@ -711,7 +613,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isAllowEditingGridCol;
         public bool IsAllowEditingGridCol
         {
             get => _isAllowEditingGridCol;
@@ -722,7 +623,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isDeliveryMethodVisible;
         public bool IsDeliveryMethodVisible
         {
             get => _isDeliveryMethodVisible;
@@ -733,7 +633,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isViewImagesEnabled;
         public bool IsViewImagesEnabled
         {
             get => _isViewImagesEnabled;
@@ -744,7 +643,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isSalesQuoteEnabled;
         public bool IsSalesQuoteEnabled
         {
             get => _isSalesQuoteEnabled;
@@ -755,7 +653,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isSalesOrderEnabled;
         public bool IsSalesOrderEnabled
         {
             get => _isSalesOrderEnabled;
@@ -766,7 +663,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isSalesInvoiceEnabled;
         public bool IsSalesInvoiceEnabled
         {
             get => _isSalesInvoiceEnabled;
@@ -777,7 +673,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isPurchaseQuoteEnabled;
         public bool IsPurchaseQuoteEnabled
         {
             get => _isPurchaseQuoteEnabled;
@@ -788,7 +683,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isPurchaseOrderEnabled;
         public bool IsPurchaseOrderEnabled
         {
             get => _isPurchaseOrderEnabled;
@@ -799,7 +693,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isPurchaseInvoiceEnabled;
         public bool IsPurchaseInvoiceEnabled
         {
             get => _isPurchaseInvoiceEnabled;
@@ -810,7 +703,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private bool _isLocationEnabled;
         public bool IsLocationEnabled
         {
             get => _isLocationEnabled;
@@ -821,11 +713,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// Copy count is clamped to at least one. For example, 0 or -3 is stored as 1, and 4 stays
-        /// 4.
-        /// </summary>
-        private int _noOfSalesCopy;
         public int NoOfSalesCopy
         {
             get => _noOfSalesCopy;
@@ -839,7 +726,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private int _selectedTab;
         public int SelectedTab
         {
             get => _selectedTab;
@@ -850,12 +736,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// FileCount also drives the attachment label and icon. With 0, the plain label and glyph
-        /// are used. With 3, the label is AttachFilesHot formatted with 3, and the highlighted
-        /// paperclip glyph is shown.
-        /// </summary>
-        private int _fileCount;
         public int FileCount
         {
             get => _fileCount;
@@ -870,7 +750,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private TermEntity _selectedTermsCombo;
         public TermEntity SelectedTermsCombo
         {
             get => _selectedTermsCombo;
@@ -881,11 +760,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// A delivery location change is processed on every assignment, including null or the same
-        /// entity, because there is no equality check.
-        /// </summary>
-        private CustomerLocEntity _deliveryLocationSelected;
         public CustomerLocEntity DeliveryLocationSelected
         {
             get => _deliveryLocationSelected;
@@ -899,11 +773,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// PriceEntities1 is backed by _priceEntities; the names differ, but this is the only
-        /// accessor shown for that field.
-        /// </summary>
-        private ObservableCollection<InvPriceEntity> _priceEntities;
         public ObservableCollection<InvPriceEntity> PriceEntities1
         {
             get => _priceEntities;
@@ -914,7 +783,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private ObservableCollection<CustomerLocEntity> _deliveryLocationList;
         public ObservableCollection<CustomerLocEntity> DeliveryLocationList
         {
             get => _deliveryLocationList;
@@ -925,7 +793,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private ObservableCollection<OptFieldsEntity> _optionalFieldNames;
         public ObservableCollection<OptFieldsEntity> OptionalFieldsNames
         {
             get => _optionalFieldNames;
@@ -936,7 +803,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private ObservableCollection<string> _fieldNameList;
         public ObservableCollection<string> FieldNameList
         {
             get => _fieldNameList;
@@ -947,11 +813,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// SelectedFieldDataList holds the entries for the currently chosen optional field, whereas
-        /// FieldDataList keeps one collection per field.
-        /// </summary>
-        private IList<string> _selectedFieldDataList;
         public IList<string> SelectedFieldDataList
         {
             get => _selectedFieldDataList;
@@ -962,11 +823,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// FieldDataList is an array of collections. Callers index it and should keep the indexes
-        /// aligned with the optional field lists.
-        /// </summary>
-        private ObservableCollection<string>[] _fieldDataList;
         public ObservableCollection<string>[] FieldDataList
         {
             get => _fieldDataList;
@@ -977,7 +833,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private string _cRMLabel;
         public string CRMLabel
         {
             get => _cRMLabel;
@@ -988,11 +843,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        /// <summary>
-        /// Each time this is set to true, CRM details are fetched again for the current customer
-        /// name and document number, even if it was already true.
-        /// </summary>
-        private bool _isCRMEnabled;
         public bool IsCRMEnabled
         {
             get => _isCRMEnabled;
@@ -1007,7 +857,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private int _cRMCount;
         public int CRMCount
         {
             get => _cRMCount;

@@ -85,73 +85,53 @@ namespace Palladium.ViewModels.AccountsReceivable
         private List<ItemWeightListEntity> _lstPartNumbers = new List<ItemWeightListEntity>();
 
         private bool _isCRMEnabled = true;
-        #endregion
 
+        #endregion
         #region EVENTS
-        public delegate void DlgtOpenProjectAllocationForm();
         public event DlgtOpenProjectAllocationForm EventOpenProjectAllocationForm;
 
-        public delegate void DlgtOpenUserEnteredForm();
         public event DlgtOpenUserEnteredForm EventOpenUserEnteredForm;
 
-        public delegate void DlgtOpenInvItemContainers();
         public event DlgtOpenInvItemContainers EventOpenInvItemContainers;
 
         public delegate void DlgtGetIndexOfCell(object rowIndex, object command, FreehandQuotesViewModel ctrlViewModel);
         public event DlgtGetIndexOfCell EventGetIndexOfCell;
 
-        public delegate void DlgtOpenInventoryLocationPicker();
         public event DlgtOpenInventoryLocationPicker EventOpenInventoryLocationPicker;
 
-        public delegate void DlgtOpenExtendedDescription(ref string extDesc);
         public event DlgtOpenExtendedDescription EventOpenExtendedDescription;
 
-        public delegate void DlgtOpenSalesPrice();
         public event DlgtOpenSalesPrice EventOpenSalesPrice;
 
-        public delegate void DlgtOpenTaxCodePicker();
         public event DlgtOpenTaxCodePicker EventOpenTaxCodePicker;
 
-        public delegate void DlgtOpenTaxLinePicker();
         public event DlgtOpenTaxLinePicker EventOpenTaxLinePicker;
 
-        public delegate void DlgtOpenVendorPickerForm();
         public event DlgtOpenVendorPickerForm EventOpenVendorPickerForm;
 
-        public delegate void DlgtOpenInvVendorPickerForm();
         public event DlgtOpenInvVendorPickerForm EventOpenInventoryVendorPickerForm;
 
-        public delegate void DlgtOpenGoogleMapForm();
         public event DlgtOpenGoogleMapForm EventOpenGoogleMapForm;
 
-        public delegate void DlgtOpenItemWeightForm();
         public event DlgtOpenItemWeightForm EventOpenItemWeightForm;
 
-        public delegate void DlgtOpenDeliveryCostForm();
         public event DlgtOpenDeliveryCostForm EventOpenDeliveryCostForm;
 
-        public delegate void DlgtOpenPurchasesCopySO();
         public event DlgtOpenPurchasesCopySO EventOpenPurchasesCopySO;
 
-        public delegate void DlgtOpenMandatoryFieldsForm();
         public event DlgtOpenMandatoryFieldsForm EventOpenMandatoryFieldsForm;
 
-        public delegate void DlgtOpenInvJournalCodes();
         public event DlgtOpenInvJournalCodes EventOpenInvJournalCodes;
 
         public delegate void DlgtHideSalesGridRow(int row);
         public event DlgtHideSalesGridRow EventHideFreehandGridRow;
 
-        public delegate void DlgtGridLastRowFocus();
         public event DlgtGridLastRowFocus EventGridLastrowFocus;
 
-        public delegate void DlgtOpenActiveReportViewer();
         public event DlgtOpenActiveReportViewer EventOpenActiveReportViewer;
 
-        public delegate void DlgtOpenAttachementForm();
         public event DlgtOpenAttachementForm EventOpenAttachementForm;
 
-        public delegate void DlgtOpenCRMUserProcessingForm();
         public event DlgtOpenCRMUserProcessingForm EventOpenCRMUserProcessingForm;
         #endregion
 

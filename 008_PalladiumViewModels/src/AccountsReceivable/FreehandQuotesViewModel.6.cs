@@ -12,7 +12,6 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
 using Palladium.Common.Shared;
-using Palladium.ViewModels.Common;
 using Palladium.Common.Enums;
 using Palladium.ViewModels.HelperClasses;
 using System.Data;

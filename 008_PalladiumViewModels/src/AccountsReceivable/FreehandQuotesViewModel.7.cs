@@ -14,7 +14,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.SalesOrders;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -14,12 +14,9 @@ using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
-using Palladium.Entities.LoggingEntities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Save;
 using System.Data;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.Common.Helpers.Update;
 using Palladium.Model;
 using System.Threading.Tasks;
 using System.Windows;
@@ -27,10 +24,6 @@ using System.Data.SqlClient;
 using Palladium.Common.Constants;
 using Palladium.Entities.CommonEntity;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.ViewModels.Dialogs;
-using Palladium.Common.Entities;
-using NorreLio.Palladium.Common.Vendor;
-using Palladium.Entities.SOAHEntities;
 using Application = System.Windows.Application;
 using ApplicationProductName = Palladium.Common.Shared.SystemVariables;
 using Color = System.Windows.Media.Color;
@@ -38,8 +31,6 @@ using MessageBox = System.Windows.Forms.MessageBox;
 using MessageBoxButtons = System.Windows.Forms.MessageBoxButtons;
 using MessageBoxIcon = System.Windows.Forms.MessageBoxIcon;
 using DialogResult = System.Windows.Forms.DialogResult;
-using NorreLio.Palladium.Common.Tax.Structures;
-using Palladium.Common.Entities.SOAHEntities;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -13,7 +13,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
-using Palladium.Entities.Financials;
 using Palladium.ViewModels.HelperClasses;
 using System.Windows.Forms;
 

@@ -8,7 +8,6 @@ using System.Windows.Forms;
 using Palladium.Entities;
 using Palladium.BusinessService.Inventory;
 using Palladium.DataAccess.Repository.Inventory;
-using Palladium.BusinessService.AccountsReceivable;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities.AccountsReceivable;

@@ -9,7 +9,6 @@ using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Entities;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

@@ -15,11 +15,10 @@ using Palladium.Entities;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
 using System.Windows.Forms;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using System.Threading.Tasks;
 using NorreLio.Palladium.Common.Tax;
 
-using Palladium.Common.Resources;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -3,14 +3,7 @@ using GalaSoft.MvvmLight.Command;
 using Newtonsoft.Json;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.ReportsRepo;
 using Palladium.Entities;
-using Palladium.Entities.ReportEntities;
-using Palladium.Report.CS.AccReceivable;
-using Palladium.Reports.AccountsReceivable;
-using Palladium.Reports.AccReceivable;
-using Palladium.Reports.CRM;
-using PallComLibSt;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
@@ -18,14 +11,11 @@ using System.Data;
 using System.Linq;
 using Palladium.Common;
 using DevExpress.Xpf.PivotGrid;
-using ConfigurationManager = PallComLibTx.Configs.ConfigurationManager;
 using Palladium.CustomControls;
 using Palladium.Model;
 using System.Windows.Controls;
 using DevExpress.Xpf.Grid;
 using static Palladium.DataAccess.Repository.CustomerDB;
-using Palladium.Model.AccountsReceivable;
-using PallComLibDB;
 using Microsoft.VisualBasic;
 using Palladium.Reports;
 using Microsoft.Win32;
@@ -290,15 +280,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 				RaisePropertyChanged(() => AllowEditAllColumn);
 			}
 		}
-		public ObservableCollection<string> CustomerList
-		{
-			get { return _customerList; }
-			set
-			{
-				_customerList = value;
-				RaisePropertyChanged(() => CustomerList);
-			}
-		}
+
 		public bool IsReceiptAmtReadOnly
 		{
 			get { return _isReceiptAmtReadOnly; }

@@ -8,22 +8,18 @@ using System.Windows.Forms;
 //Common
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Languages;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.CustomControls;
 //Entities
 using Palladium.Entities;
-using Palladium.Entities.EmployeeSetup;
 //DataAccess
 using Palladium.DataAccess;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 //ViewModels
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.AccountsReceivable.CashRegister;
 using Palladium.ViewModels.AccountsPayable;
-using Palladium.ViewModels.GeneralLedger;
 using Palladium.ViewModels.ControlPanel;
 using System.Windows;
 

@@ -5,7 +5,6 @@ using GrapeCity.ActiveReports.Export.Pdf;
 using GrapeCity.ActiveReports.Export.Pdf.Section;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Enums;
-using Palladium.Common.Extensions;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

@@ -14,7 +14,6 @@ using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document;
 using GrapeCity.ActiveReports.Export.Pdf.Section;
 using GrapeCity.ActiveReports.Viewer.Win;
-using Palladium.BusinessService.ReportService.Model;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

@@ -407,36 +407,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             _isLoading = false;
         }
 
-        /// <summary>
-        /// Returns the next number for the document type being edited. addIncrement is passed
-        /// through to the number source. Credit requests read the result from
-        /// CommonProperties.PL_DocName, so GetNextUId must finish before that read. Any other type
-        /// returns an empty string.
-        /// </summary>
-        public async Task<string> GetNextDocNumber(long addIncrement = 0)
-        {
-            string returnValue = "";
-
-            switch (_transactionType)
-            {
-                case ARSalesType.Invoice:
-                case ARSalesType.Cash:
-                    returnValue = await _salesDB.GetNewNumber(PL_INV_SO_DocType.SALES_INVOICE, addIncrement);
-                    break;
-                case ARSalesType.LaybyPaid:
-                    returnValue = await _salesDB.GetNewNumber(PL_INV_SO_DocType.SALES_ORDER, addIncrement);
-                    break;
-                case ARSalesType.Quote:
-                    returnValue = await _salesDB.GetNewNumber(PL_INV_SO_DocType.SALES_QUOTE, addIncrement);
-                    break;
-                case ARSalesType.LayBuild:
-                    await _commonAccessDB.GetNextUId(_nextCRNumber, PL_INV_SO_DocType.CREDIT_REQUEST, addIncrement,
-                                                    string.Empty, string.Empty);
-                    returnValue = CommonProperties.PL_DocName.Trim();
-                    break;
-            }
-            return returnValue;
-        }
 
         /// <summary>
         /// Adds addIncrement to _nextCRNumber, so repeated calls accumulate. The incoming number is

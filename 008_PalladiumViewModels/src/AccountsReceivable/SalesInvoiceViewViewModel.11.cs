@@ -14,25 +14,18 @@ using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Common.Tax;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.CommonRepository;
 using Palladium.DataAccess.Repository.Inventory;
-using Palladium.DataAccess.Repository.SystemAdministration;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.Administration;
 using Palladium.Entities.CommonEntity;
-using Palladium.Entities.CompanySetup;
-using Palladium.Entities.PurchasesEntity;
 using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.BusinessService.AccountsReceivable;
 using Excep = Palladium.Common.Shared.ExceptionMessageConstants;
 using CommonSystVar = Palladium.Common.Shared.SystemVariables;
 using GalaSoft.MvvmLight.Messaging;
-using Palladium.Entities.Administration.CompanyMaintenance;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -10,7 +10,6 @@ using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
-using Palladium.Model.AccountsReceivable;
 using Palladium.Reports;
 using System;
 using System.Collections.Generic;
@@ -24,10 +23,6 @@ using System.Windows.Forms;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
-using Palladium.Common.JsonParsingHelpers;
-using Palladium.Common.JsonParsingHelpers.JsonParsingEntities;
-using NorreLio.Palladium.Common.JsonParsingHelpers.JsonParsingEntities;
-using NorreLio.Palladium.Common.JsonParsingHelpers;
 using Palladium.Common.Enums;
 
 #endregion

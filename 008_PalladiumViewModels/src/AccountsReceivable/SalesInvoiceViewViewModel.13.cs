@@ -15,14 +15,9 @@ namespace Palladium.ViewModels.AccountsReceivable
     using GalaSoft.MvvmLight;
     using GalaSoft.MvvmLight.Command;
 
-    using Palladium.BusinessService.Environment.Model;
-    using Palladium.BusinessService.Localization;
-    using Palladium.BusinessService.UserProfile;
     using Palladium.Common.Enums;
-    using Palladium.Common.Exceptions;
     using Palladium.Common.Helpers;
-    using Palladium.Common.Reports;
-    using Palladium.Common.Settings;
+    using NorreLio.Palladium.Common.Settings;
     using Palladium.Common.Shared;
     using Palladium.CustomControls;
     using Palladium.DataAccess.Repository;

@@ -7,26 +7,17 @@ using System.Drawing;
 using System.Linq;
 using System.Threading.Tasks;
 using System.Windows.Forms;
-using Palladium.Common.Contracts;
-using Palladium.Common.Customize;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Security;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Entities.Report;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.CustomerOrderProcessing;
 using Palladium.Entities;
 using Palladium.Entities.CommonEntity;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.Implementations;
-using Palladium.ViewModels.Reports;
-using Palladium.ViewModels.SetupAndMaintenance;
-using Palladium.ViewModels.StockControl;
 using static Palladium.Common.Shared.SystemVariables;
 
 

@@ -6,16 +6,12 @@ namespace Palladium.ViewModels.AccountsReceivable
     using DevExpress.Xpf.Grid.DragDrop;
     using GalaSoft.MvvmLight.Command;
     using Newtonsoft.Json;
-    using Palladium.Common.Codes;
     using Palladium.Common.Enums;
     using Palladium.Common.Helpers;
-    using Palladium.Common.Helpers.Common;
     using Palladium.Common.Shared;
     using Palladium.Entities;
     using Palladium.Entities.AccountsReceivable;
-    using Palladium.Reports.Common;
     using Palladium.ViewModels.HelperClasses;
-    using NorreLio.Palladium.Business.Common;
     using NorreLio.Palladium.Common.Settings;
     using System;
     using System.Collections.Generic;

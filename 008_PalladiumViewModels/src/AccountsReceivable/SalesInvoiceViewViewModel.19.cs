@@ -1,38 +1,15 @@
 #region Using directive
-using Palladium.BusinessService.AccountsPayable;
-using Palladium.BusinessService.AccountsReceivable;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.FrameworkHelper.Interfaces;
 using Palladium.Common.Helpers;
-using Palladium.Common.ProcessPrinting;
 using Palladium.Common.Services;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Reports;
-using Palladium.Reports.CS;
-using Palladium.ViewModels.Shared;
-using NorreLio.Palladium.Common.Accounts;
-using NorreLio.Palladium.Common.AddressBook;
-using NorreLio.Palladium.Common.Data;
-using NorreLio.Palladium.Common.Files;
-using NorreLio.Palladium.Common.Inventory.Tax;
-using NorreLio.Palladium.Common.Inventory.Tx;
-using NorreLio.Palladium.Common.MultiLanguages;
-using NorreLio.Palladium.Common.ProcessPrinting;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Standard;
-using NorreLio.Palladium.Common.Standard.modGeneralProc;
-using NorreLio.Palladium.Common.Standard.modGlobalProcedures;
-using NorreLio.Palladium.Common.Standard.modPrinterFunctions;
-using NorreLio.Palladium.Common.Standard.strFunctions;
 using NorreLio.Palladium.Common.Tax;
-using NorreLio.Palladium.Common.VersionCompatibility;
-using NorreLio.Palladium.Common.Vouchers;
-using PyxisERP.Reports.Model;
-using PyxisERP.Reports.ViewModel;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -45,11 +22,8 @@ using System.Windows;
 using System.Windows.Forms;
 using Microsoft.CSharp.RuntimeBinder;
 using Newtonsoft.Json;
-using Palladium.BusinessService.InventoryManager;
-using Palladium.Common.Settings;
-using Palladium.Common.VersionCompatibility.ValidationMessage;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Model;
-using Palladium.Common.Interfaces.AccountsReceivable.Sales;
 #endregion
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -3,8 +3,6 @@ using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.ViewModels.AccountsReceivable.Model;
-using Palladium.ViewModels.Common.ViewModel;
 using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;

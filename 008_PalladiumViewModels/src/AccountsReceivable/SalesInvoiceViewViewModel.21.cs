@@ -7,21 +7,14 @@ using System.Linq;
 using System.Runtime.Serialization;
 
 using Palladium.Common.Enums;
-using Palladium.Common.Enums.SystemSecurity;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.Sundry;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.CustomControls.Converters;
-using Palladium.CustomControls.CommonControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.Model;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.MarginCalculation;
-using Palladium.ViewModels.TaxCalculation;
-using Palladium.ViewModels.Sundry;
 
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
@@ -30,12 +23,8 @@ using NorreLio.Palladium.Common.Tax;
 
 using System.Windows.Forms;
 using Environment = System.Environment;
-using Palladium.DataAccess.Common;
-using Palladium.ViewModels.WarehousingAndLogistics;
 
 using GrapeCity.ActiveReports.Viewer.Win;
-using Palladium.Reports.CS.AccountsReceivable;
-using Palladium.ViewModels.Reports.WaveWMS;
 using Palladium.ViewModels.CRM;
 using GrapeCity.ActiveReports.Design;
 

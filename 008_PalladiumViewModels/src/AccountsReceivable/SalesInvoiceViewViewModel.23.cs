@@ -1,8 +1,7 @@
-using Palladium.BusinessService.BusinessServiceProxy;
 using Palladium.Common.Enums;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -10,13 +9,9 @@ using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.ViewModels.ViewModelInterface;
-using Palladium.Entities.Report;
 using System.Linq.Expressions;
 using Palladium.Reports;
 using GrapeCity.ActiveReports;
-using Palladium.Entities.BatchPrinting;
-using Palladium.BusinessService.SMTP;
 using System.IO.Ports;
 using Palladium.Common.Helpers;
 

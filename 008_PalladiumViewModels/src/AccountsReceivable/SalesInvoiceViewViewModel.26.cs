@@ -18,7 +18,6 @@ using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.ItemMaster;
 using Palladium.Reports;
 
 namespace Palladium.ViewModels.AccountsReceivable

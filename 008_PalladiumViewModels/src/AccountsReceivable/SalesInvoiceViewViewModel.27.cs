@@ -17,15 +17,7 @@ using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.Model.HelperModel;
-using Palladium.Reports.AccountsReceivable;
-using Palladium.Reports.AccountsReceivable.Forms;
-using Palladium.ViewModels.Common.Communications;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.WBDService;
-using Palladium.ViewModels.WBDServiceLive;
-using Palladium.ViewModels.WBHService;
-using Palladium.ViewModels.WBHServiceLive;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

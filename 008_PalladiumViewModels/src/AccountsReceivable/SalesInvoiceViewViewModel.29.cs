@@ -11,7 +11,6 @@ using DevExpress.Xpf.Grid;
 using DevExpress.Xpf.PivotGrid;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Images;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;

@@ -2,37 +2,24 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Collections.ObjectModel;
-using PallComLibSt.Settings;
 
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
 using Palladium.Entities;
 using System.Windows;
 using System.ComponentModel;
-using Palladium.Entities.Common;
-using Palladium.Model.AccountsReceivable;
-using Palladium.Model.AccountsPayable;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using System.Reflection;
-using Palladium.Model.WhseAdmin;
-using Palladium.Model.Main;
-using Palladium.Model.InvAdmin;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.Model.Common.TX;
 using System.Windows.Threading;
-using Palladium.Model.CommonDB;
-using PallComLibSt.ClsFunctions;
-using NorreLio.Palladium.Common.DB;
 using Palladium.Common;
-using PallComLibSt.SystemEntities;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using GrapeCity.ActiveReports.Viewer;
 
 using System.Data;
-using NorreLio.Palladium.Common.Tax.Model;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -18,7 +18,6 @@ using System.Runtime.CompilerServices;
 
 using Palladium.ViewModels;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.UserManagement;
 using System.Transactions;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
@@ -30,24 +29,14 @@ using Palladium.Entities;
 using Palladium.DataAccess.Repository;
 using System.Data.SqlClient;
 
-using Palladium.Common.Logger;
-using Palladium.Common.Serializer;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.Common.Logger.ProcessLog;
-using Palladium.Common.Logger.ProcessLog.AccountsPayable;
-using Palladium.Reports.Tools.Printing;
-using Palladium.Common.DefaultOptions.Sales;
 
-using Palladium.Reports.IO;
 using Palladium.CustomControls;
-using Palladium.Common.Enums.ImportExportFields;
-using Palladium.Common.Tax;
+using NorreLio.Palladium.Common.Tax;
 using NorreLio.Palladium.Common.Tax;
 using System.Data.Odbc;
-using Palladium.Common.Operations.AccountsReceivable;
-using Palladium.Reports.Tools;
 
 using MessageBox = System.Windows.Forms.MessageBox;
 

@@ -3,18 +3,13 @@
 using GalaSoft.MvvmLight.CommandWpf;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.Repositories;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using static Palladium.Common.Shared.ExceptionMessage;
-using Palladium.ViewModels.AccountsReceivable.HelperClasses;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Views.AccountsReceivable;
-using Palladium.ViewModels.Reports;
-using Palladium.Entities.Views.AccountReceivable;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

@@ -11,9 +11,6 @@ using DevExpress.XtraEditors.DXErrorProvider;
 using System.ComponentModel;
 using Palladium.Common.Shared;
 using System.Data.SqlClient;
-using Palladium.Common.Converters;
-using Palladium.Common.Interfaces;
-using Palladium.Common.CurrencyConverter;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

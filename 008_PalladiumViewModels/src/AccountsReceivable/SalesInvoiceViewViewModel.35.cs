@@ -10,7 +10,7 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Enums;
+using Palladium.Common.Enums;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 

@@ -6,36 +6,24 @@ using Palladium.ViewModels.HelperClasses;
 using Palladium.Entities.AccountsReceivable;
 using DevExpress.Xpf.Grid;
 using System.Windows;
-using Palladium.Common.ViewModels;
 using System.Windows.Controls;
 using System.Windows.Forms;
-using PrintForms;
 using System.Web;
 using Palladium.CustomControls;
 
 using System.ComponentModel;
 using Palladium.Entities;
-using Palladium.Entities.Analysis;
-using PalDataAccess;
 using Palladium.Reports;
 using System.Threading.Tasks;
 
 using Palladium.Common.Helpers;
-using Palladium.ViewModels.Graphs;
-using Palladium.Entities.Common;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.Entities.DynamicForms;
-using EnvironmentProcess;
 using Newtonsoft.Json;
-using TaskCommon;
 
 using System.Xml.Serialization;
 using System.Dynamic;
 using GrapeCity.ActiveReports.Viewer.Win;
-using Palladium.Reports.Analytics;
-using Palladium.ViewModels.DynamicForms;
-using Palladium.Common.Messages;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

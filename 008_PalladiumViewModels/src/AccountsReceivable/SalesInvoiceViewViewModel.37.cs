@@ -7,7 +7,6 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.ExternalClasses;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using System;

@@ -10,16 +10,9 @@ using Palladium.Model;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.BusinessService;
-using Palladium.BusinessService.EntityPath;
-using Palladium.BusinessService.AccountsReceivable;
-using Palladium.BusinessService.Common;
-using Palladium.ViewModels.Common;
-using Palladium.ViewModels.UserMgmt;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Enums;
-using Palladium.Common.ApktTran;
-using Palladium.Common.Tax;
-using Palladium.Common.Errors;
+using NorreLio.Palladium.Common.Tax;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

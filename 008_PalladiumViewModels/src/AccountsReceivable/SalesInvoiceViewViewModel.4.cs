@@ -15,23 +15,11 @@ using Newtonsoft.Json;
 using OpenPop.Mime;
 using OpenPop.Pop3;
 using Palladium.Common;
-using Palladium.Dialogs;
 using Palladium.Entities;
-using Palladium.PresentationLogicLayer;
 using Palladium.Reports;
-using Palladium.Utilities;
-using Palladium.ViewModels.AccountsReceivable.Reports;
-using PallCon;
 using Microsoft.Win32;
 using Palladium.DataAccess;
-using Palladium.DataAccess.CustomerManagement;
-using Palladium.DataAccess.Trade;
-using Palladium.DataAccess.WorkOrders;
 using DevExpress.Xpf.Editors.Internal;
-using Group = PallCon.Group;
-using Palladium.DataAccess.Database;
-using Palladium.DataAccess.Inventory;
-using Palladium.DataAccess.MyCompany;
 using Microsoft.VisualBasic;
 #endregion
 

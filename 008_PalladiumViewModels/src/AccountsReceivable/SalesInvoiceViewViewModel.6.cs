@@ -1,10 +1,7 @@
 #region Using Directives
 
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Spc;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.BusinessService.Master;
-using Palladium.BusinessService.Sales;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
@@ -12,7 +9,6 @@ using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
-using Palladium.Entities.ViewModels;
 using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;
@@ -21,10 +17,7 @@ using System.ComponentModel;
 using System.Globalization;
 using System.Linq;
 using System.Runtime.Serialization;
-using Palladium.BusinessService.AccountsReceivable;
-using Palladium.Common.Global;
 using System.Threading.Tasks;
-using Palladium.BusinessService.Purchases;
 
 #endregion Using Directives
 

@@ -15,10 +15,8 @@ using Palladium.Common.Helpers;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Shared;
 using static Palladium.Common.Shared.SystemMethods;
-using Palladium.ViewModels.AccountsReceivable.RentalOrders;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Report.CS;
-using Palladium.ViewModels.AccountsReceivable.Sales;
 using GalaSoft.MvvmLight.Messaging;
 
 namespace Palladium.ViewModels.AccountsReceivable

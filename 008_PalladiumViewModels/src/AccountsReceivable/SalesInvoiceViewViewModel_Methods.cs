@@ -1,13 +1,11 @@
 using DevExpress.Mvvm;
 using GalaSoft.MvvmLight.Ioc;
-using Palladium.Common.Attributes;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Common.Tax;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.StockTakes;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;

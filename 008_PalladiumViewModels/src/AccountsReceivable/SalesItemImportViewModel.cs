@@ -20,7 +20,6 @@ namespace Palladium.ViewModels.AccountsReceivable
     using CustomControls;
     using GalaSoft.MvvmLight.Command;
     using Newtonsoft.Json;
-    using PallComLibSt;
 
     public partial class SalesItemImportViewModel : BaseViewModel
     {

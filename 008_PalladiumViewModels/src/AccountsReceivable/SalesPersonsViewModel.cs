@@ -19,19 +19,14 @@ using Palladium.Common.Enums;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Model;
 using System.Windows.Threading;
-using Palladium.Entities.General;
 using GalaSoft.MvvmLight.Views;
 using System.Data.SqlClient;
-using Palladium.Common.Interfaces;
 using Microsoft.Practices.ServiceLocation;
-using Palladium.DataAccess.Repository.General;
 using Palladium.Common.Helpers;
 using GrapeCity.ActiveReports;
-using Palladium.DataAccess.Repository.Reports;
 using Palladium.Report.CS.Reports;
 using Palladium.Report.CS.Datasets;
 using Palladium.DataAccess.Repository;
-using Palladium.Common.Helpers.BarChartCollection;
 using MessageBox = System.Windows.MessageBox;
 
 namespace Palladium.ViewModels.AccountsReceivable

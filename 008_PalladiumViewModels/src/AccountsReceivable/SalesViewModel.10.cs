@@ -15,8 +15,6 @@ using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.BusinessService;
-using Palladium.BusinessService.AccountsReceivable;
-using Palladium.BusinessService.Common;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
@@ -24,7 +22,6 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Model;
 using Palladium.ViewModels;
-using Palladium.ViewModels.Common;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

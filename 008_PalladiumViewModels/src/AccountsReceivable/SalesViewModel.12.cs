@@ -13,7 +13,7 @@ using System.ComponentModel;
 using System.Data;
 using System.Linq;
 using System.Threading.Tasks;
-using NorreLio.Palladium.DataAccess.Repository;
+using Palladium.DataAccess.Repository;
 using System.Windows.Forms;
 using Clipboard = System.Windows.Clipboard;
 using Palladium.Reports;

@@ -15,16 +15,11 @@ using Palladium.Model;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.Setup.Base;
-using Palladium.ViewModels.Common.Base;
-using Palladium.ViewModels.Inventory.StockIn.Base;
-using Palladium.Common.Extensions;
 using Common = Palladium.Model.Common;
 using DataAccess = Palladium.DataAccess;
 using booleanVal = Palladium.Common.Shared.SystemVariables.booleanVal;
 using NorreLio.Palladium.Common.Settings;
 using System.ComponentModel;
-using Palladium.Common.Options;
 #endregion
 namespace Palladium.ViewModels.AccountsReceivable
 {

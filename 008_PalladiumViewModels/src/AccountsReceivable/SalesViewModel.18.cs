@@ -9,24 +9,19 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.CommonEntity;
-using Palladium.Utils;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Shared;
+using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using DevExpress.Xpf.Grid;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
-using NorreLio.Core.CommonAppCalls;
-using NorreLio.Core.DBCalls;
-using NorreLio.Core.Helpers;
 using DevExpress.XtraRichEdit.Model;
 using System.Collections.ObjectModel;
 using System.Windows.Forms;
-using NorreLio.Palladium.Common.Helper;
-using NorreLio.Palladium.Reports;
-using static Palladium.Common.Enums;
+using Palladium.Reports;
+using Palladium.Common.Enums;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

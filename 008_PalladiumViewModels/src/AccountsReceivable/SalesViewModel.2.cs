@@ -1,4 +1,3 @@
-using Palladium.ViewModels.ViewModels.AccountsReceivable;
 using System.ComponentModel;
 using System.Resources;
 using System.Runtime.CompilerServices;

@@ -7,18 +7,14 @@ using System.Linq;
 using System.Windows.Forms;
 using System.Text;
 
-using Palladium.Reports.Helpers;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
-using Palladium.Reports.Entities;
-using Logger;
 
 using Palladium.Entities;
 using Palladium.CustomControls;
 using Palladium.Common.Helpers;
 using DevExpress.Xpf.Grid;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.Common.DataManagers;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

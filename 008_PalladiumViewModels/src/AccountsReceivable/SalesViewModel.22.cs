@@ -6,17 +6,13 @@ using System.Linq;
 using System.Runtime.Serialization;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Resources.Report;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
-using Palladium.Common.Tax;
-using Palladium.DataAccess.AccountsReceivable;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.DataAccess.AccountsPayable;
 using Palladium.BusinessService.HelperService;
 using System.Windows;
-using Palladium.Common.Inventory.Purchase;
 using Palladium.CustomControls;
 
 namespace Palladium.ViewModels.AccountsReceivable

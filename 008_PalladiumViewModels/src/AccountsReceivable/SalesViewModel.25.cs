@@ -5,7 +5,6 @@ namespace Palladium.ViewModels.AccountsReceivable
     using Palladium.Common.Enums;
     using Palladium.Common.Shared;
     using Palladium.Entities;
-    using Palladium.ViewModels.Common;
     using Palladium.ViewModels.HelperClasses;
     using System;
     using System.ComponentModel;

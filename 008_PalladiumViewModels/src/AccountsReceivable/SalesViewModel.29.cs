@@ -6,25 +6,15 @@
   using System.Linq;
   using GalaSoft.MvvmLight.Command;
   using Palladium.Common.Enums;
-  using Palladium.Common.Gifting;
   using Palladium.Common.Helpers;
   using Palladium.Common.Shared;
-  using Palladium.Common.TaskScheduler.Import.VouchersAndTransactions;
-  using Palladium.Common.Tax.Constantsz;
-  using Palladium.Common.Tax.models;
   using Palladium.CustomControls;
-  using Palladium.DataAccess.Repository.Interface;
   using Palladium.Entities;
-  using Palladium.Entities.MandateValidation;
   using Palladium.Model;
-  using Palladium.ViewModels.AddonMessageHandler;
-  using NorreLio.PallComLib;
-  using NorreLio.PallComLib.BarcodeScanning;
-  using NorreLio.Palladium.Common;
+  using Palladium.Common;
   using NorreLio.Palladium.Common.Settings;
-  using NorreLio.Palladium.Common.Tax.modTxFunctions;
+  using static NorreLio.Palladium.Common.Tax.modTxFunctions;
   using static Palladium.Common.Enums.SerialLotStatus;
-  using NorreLio.PallComLibDB;
   using GalaSoft.MvvmLight.Threading;
   #endregion
 

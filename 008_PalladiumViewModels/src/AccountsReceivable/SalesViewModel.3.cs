@@ -12,29 +12,18 @@ using GalaSoft.MvvmLight.Command;
 using Palladium.BusinessService;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Models;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Reports;
-using Palladium.View.AccountsReceivable;
-using NorreLio.Palladium.Common;
-using NorreLio.Palladium.CommonControls;
-using PalliCommon.UI;
-using PalliCommon.UI.PopUp;
-using PalliDataObjects;
+using Palladium.Common;
 using GrapeCity.ActiveReports.Document.Extensibility;
 using static Palladium.Reports.CustomerInvoiceReport;
-using Palladium.ViewModels.Reports;
-using Palladium.ViewModels.IntercompanyTransfer;
 using Palladium.Common.Shared;
 using GrapeCity.ActiveReports;
-using Palladium.View.CompanyPayments;
-using Palladium.View;
 using Microsoft.VisualBasic;
 using DevExpress.Xpf.Editors;
 using Palladium.Model;
 using DevExpress.Xpf.Grid;
-using Palladium.ViewModels.Search;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

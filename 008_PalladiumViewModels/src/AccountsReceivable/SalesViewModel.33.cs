@@ -16,7 +16,6 @@ using Newtonsoft.Json.Linq;
 
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Expressions;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
 
@@ -25,15 +24,10 @@ using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.File;
 
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.Printing;
 
-using Palladium.ViewModels.Reports;
-using Palladium.ViewModels.Utilities;
 using Palladium.ViewModels.HelperClasses;
 
 using Palladium.BusinessService;
-using Palladium.Reports.AccountsReceivable;
-using Palladium.Settings;
 using Palladium.Model;
 
 using NorreLio.Palladium.Common.Tax;

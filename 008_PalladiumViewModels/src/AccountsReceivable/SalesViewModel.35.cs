@@ -9,21 +9,10 @@ using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
 using System.Threading.Tasks;
-using PallComLibTx.SalesReport;
 using System.ComponentModel;
 using Palladium.DataAccess.Repository;
-using Palladium.ViewModels.Development;
-using Palladium.ViewModels.Development.Backup;
-using Palladium.ViewModels.CostManagement;
-using Palladium.ViewModels.CustomerManagement;
-using Palladium.ViewModels.SectionSummary;
-using Palladium.ViewModels.ExchangeRate;
 using Palladium.CustomControls;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.Maintenance;
-using PallComLibSt;
-using Palladium.ViewModels.Reports;   
-using PallComLibTx.CustomerReport;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -21,15 +21,11 @@ using GalaSoft.MvvmLight.Messaging;
 using Palladium.BusinessService.HelperService;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Services.Reposervice;
-using Palladium.Common.Functions;
 using Palladium.Common.Helpers;
 using Palladium.Common.Services;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.CustomControls.AccountsReceivable;
-using Palladium.CustomControls.VisualAid;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Workshop;
@@ -37,21 +33,17 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.VisualAid;
 using Palladium.Entities.Workshop;
-using Palladium.Model.HelperClasses;
 using Palladium.Reports;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.VisualAid;
 using Palladium.ViewModels.Workshop;
 
 
 
 using Palladium.ViewModels.HelperClasses;
 
-using PLCompLibrary;
 using NorreLio.Palladium.Common.Settings;
 
-using WpfPrintControl;
 
 #endregion
 

@@ -1,7 +1,7 @@
 using Palladium.BusinessService;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -12,32 +12,19 @@ using System.ComponentModel;
 using DevExpress.Xpf.Editors.Settings;
 using DevExpress.Xpf.Grid;
 using Microsoft.Practices.ServiceLocation;
-using Palladium.BusinessService.Payments;
 using Palladium.BusinessService.HelperService;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
-using Palladium.ViewModels.Administration;
-using Palladium.ViewModels.Analysis.Financial;
-using Palladium.ViewModels.Background;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.HelperClasses.Markup;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.Inventory.AdwStock;
-using Palladium.ViewModels.Receivables.Dialogs;
 using Palladium.ViewModels.ReportViewer;
 using GrapeCity.ActiveReports.Export.Pdf.Section;
 using GrapeCity.ActiveReports.Viewer.Wpf;
 using GalaSoft.MvvmLight.Messaging;
 using System.ComponentModel.DataAnnotations;
-using Palladium.Reports.Helpers;
-using Palladium.Common.Shared.InterprocessCommunication;
-using Palladium.CustomControls.Dialogs;
-using Palladium.Reports.Receivables.Invoicing.Params;
-using Palladium.ViewModels.Services;
 using Processes = System.Diagnostics.Process;
-using Progress = Palladium.Reports.Receivables.Invoicing.Params.Progress;
 using GrapeCity.ActiveReports.Document;
 using EllipticCurve = Palladium.CustomControls.EllipticCurve;
 using GrapeCity.ActiveReports.Expressions.ExpressionObjectModel;
@@ -51,7 +38,6 @@ using MessageBoxButtons = System.Windows.Forms.MessageBoxButtons;
 using MessageBoxIcon = System.Windows.Forms.MessageBoxIcon;
 using DialogResult = System.Windows.Forms.DialogResult;
 
-using Palladium.Reports.Inventory;
 
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -9,31 +9,19 @@ namespace Palladium.ViewModels.AccountsReceivable
     using GalaSoft.MvvmLight.CommandWpf;
     using GalaSoft.MvvmLight.Messaging;
     using Common.Constants;
-    using Common.DataAdapters;
     using Common.Enums;
     using Common.Helpers;
     using Common.Shared;
     using CustomControls;
     using Entities;
-    using Interfaces;
-    using RepositoryLayer.AccountsReceivable;
     using System.Linq;
     using System.Data;
     using System.Collections.ObjectModel;
     using System.Windows.Threading;
-    using Palladium.RepositoryLayer.BusinessPartners;
 
     public partial class SalesViewModel : BaseViewModel, IDataErrorInfo
     {
-        public ObservableCollection<SalesEntity> SalesEntities { get; set; }
-        public ARSalesType _transactionType;
 
-        private bool partNumber;
-
-        private bool _isInCRRecord;
-        private List<InvExtBinEntity> _listInvBinExt;
-        private List<InvExtBinEntity> _listInvBinExtRowid;
-        private bool _isAllowNegInv;
         /// <summary>
         /// Re-checks the bin assignment for one grid line after its location, quantity or bin
         /// changes. Only Type 1 lines go through the availability search and may open the bin

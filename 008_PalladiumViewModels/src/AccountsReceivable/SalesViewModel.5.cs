@@ -1,39 +1,23 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using Palladium.Entities.AccountsReceivable.Sales;
 using Palladium.DataAccess.Repository;
-using Palladium.Repositories;
 using System.Data.SqlClient;
 using DevExpress.Xpf.Grid;
 using Palladium.Entities;
 using DevExpress.Data.Filtering;
 using System.Dynamic;
 using Palladium.ViewModels;
-using PalladiumServices;
-using Palladium.Services.FreeMarketDemand;
 using System.Data.SqlTypes;
 using DevExpress.Spreadsheet;
 using Palladium.Entities.AccountsPayable;
-using Palladium.Models.CRM;
-using Palladium.Models.GoogleMaps;
 using System.Windows.Controls;
-using Palladium.BusinessService.UserInterface;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class SalesViewModel : BaseViewModel, System.ComponentModel.IDataErrorInfo
     {
 
-        /// <summary>
-        /// Backing field for IsVisibleReceipt. Assign through the property rather than this field,
-        /// or the bound view will not be notified of the change.
-        /// </summary>
-        private bool _isVisibleReceipt;
-
-
         #region Public Properties
-
-        private Palladium.Entities.KenyaCountryTransactionHelperEntity _kenyaCountryTransactionHelperEntity;
         /// <summary>
         /// The setter raises PropertyChanged on every assignment, including null and a value equal
         /// to the current one. Bindings therefore re-read the helper even when the same instance is
@@ -65,7 +49,6 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// </summary>
         public bool IsForeign { get; set; }
 
-        private bool _isEnabledReceipt;
         /// <summary>
         /// Setting this property always raises PropertyChanged, even when the value is unchanged.
         /// Bound controls re-evaluate their enabled state each time it is assigned.
@@ -96,7 +79,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private string _receiptLabel;
         /// <summary>
         /// Text shown for the receipt controls. Null is stored and raised as-is, so the bound view
         /// receives null rather than an empty string.
@@ -111,7 +93,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private int _receiptCount;
         /// <summary>
         /// Stored exactly as assigned, with no range check. Zero and negative values reach the view
         /// unchanged, and every assignment raises PropertyChanged.

@@ -31,12 +31,8 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsPayable;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.Inventory;
-using Palladium.Entities.Inventory.Manufacturing;
-using Palladium.ViewModels.CommonAccess;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.Inventory.PriceChange;
-using Palladium.ViewModels.Inventory.Purchasing;
 using Attachment = Palladium.ViewModels.HelperClasses.Attachment;
 using MailMessage = System.Net.Mail.MailMessage;
 #endregion

@@ -7,28 +7,20 @@ using System.Windows;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Common.Tax;
+using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
-using Palladium.CustomControls.DialogViews.TransactionViewMessageBox;
-using Palladium.CustomControls.ViewModels.Shared.MessageBoxViewModels;
-using Palladium.DataAccess.Repository.Shared;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
 using Palladium.Report.CS;
-using Palladium.Reports.Helpers;
 using Palladium.ViewModels.AccountsPayable;
-using Palladium.ViewModels.Customize;
-using Palladium.ViewModels.DataAccess;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.Shared;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Threading;
-using StdString;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

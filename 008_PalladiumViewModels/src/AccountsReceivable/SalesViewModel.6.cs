@@ -4,7 +4,6 @@ using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Linq;
 using System.Threading.Tasks;
-using NorreLio.Palladium.Common.Security;
 using NorreLio.Palladium.Common.Tax;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.BusinessService;
@@ -12,11 +11,10 @@ using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.AccountsPayable;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common.Shared;
+using Palladium.Common.Shared;
 using modTxFunctions = NorreLio.Palladium.Common.Tax.modTxFunctions;
 
 namespace Palladium.ViewModels.AccountsReceivable

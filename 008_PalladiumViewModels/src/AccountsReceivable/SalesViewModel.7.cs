@@ -2,21 +2,17 @@ using GalaSoft.MvvmLight;
 using Palladium.BusinessService;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Events;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.CustomControls.Helpers;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Inventory;
-using Palladium.DataAccess.Repository.System;
 using Palladium.Entities;
 using Palladium.Reports;
 using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.PalComLibSt;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -24,8 +20,6 @@ using System.ComponentModel;
 using System.Linq;
 using System.Threading.Tasks;
 using System.Windows;
-using PalladiumCommonStandard;
-using PalladiumCustomControls;
 
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -1,6 +1,5 @@
 using Palladium.Common.Constants;
 using Palladium.Common.Enums;
-using Palladium.DataAccess.Repository.Sys;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.CustomControls;
@@ -13,19 +12,10 @@ using System.Collections.ObjectModel;
 using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Messaging;
 using Palladium.Model.Models.AccountsReceivable;
-using Palladium.Model.Models.Delivery;
-using Palladium.Model.Models.Sys;
-using Palladium.Model.Models.Inventory;
-using Palladium.Model.Models.GeneralAndAdmin;
-using PallComLibDB;
-using PallComLibSt;
 using Palladium.Reports;
 using GrapeCity.ActiveReports;
 
 #region Views
-using Palladium.Views.AccountsReceivable;
-using Palladium.Views.Delivery;
-using Palladium.Views.Inventory;
 #endregion
 
 

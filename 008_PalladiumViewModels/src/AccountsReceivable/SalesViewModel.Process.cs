@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Runtime.CompilerServices;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.Common.Constants;
@@ -10,7 +10,6 @@ using Palladium.Common.Enums;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.CustomControls;
-using Palladium.Common.Shared.Resources;
 using Palladium.Common;
 
 using pd = NorreLio.Palladium.Common.Settings;

@@ -12,7 +12,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Interfaces;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.ReportViewer;

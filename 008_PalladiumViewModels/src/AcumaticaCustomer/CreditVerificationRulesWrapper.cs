@@ -1,5 +1,4 @@
 using Palladium.Entities;
-using Palladium.ViewModels.AcumaticaCommon;
 using System.Xml.Serialization;
 
 namespace Palladium.ViewModels.AcumaticaCustomer

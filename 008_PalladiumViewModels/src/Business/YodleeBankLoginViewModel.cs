@@ -3,7 +3,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.Business;
 using Palladium.Entities.Business;
-using Palladium.Services.BusinessService;
 using GalaSoft.MvvmLight.Command;
 using System.Linq.Expressions;
 using System.Windows.Forms;

@@ -21,7 +21,7 @@ using Palladium.Entities;
 using Palladium.CustomControls;
 using Palladium.ViewModels.HelperClasses;
 
-using NorreLio.Palladium.Common.UserSettings;
+using Palladium.Common.UserSettings;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 

@@ -7,20 +7,14 @@ using Palladium.DataAccess.Repository.CRM;
 using GalaSoft.MvvmLight.Command;
 using Palladium.ViewModels.HelperClasses;
 using System.Windows;
-using Palladium.ViewModels.Common;
 using Palladium.ViewModels.AccountsReceivable;
-using Palladium.DataAccess.Repository.Setups;
 using System.IO;
-using Palladium.DataAccess.Repository.Cashier;
 using System.Net.Http;
 using Newtonsoft.Json;
 using System.Diagnostics;
 using Palladium.Common;
 using Palladium.Common.Shared;
-using Palladium.DataAccess.Repository.Vendor;
 using Palladium.Common.Enums;
-using Palladium.DataAccess.Repository.Customer;
-using Palladium.DataAccess.Repository.Negotiations;
 using Palladium.ViewModels.CRM.Widgets;
 using System.Windows.Controls;
 using Palladium.CustomControls;
@@ -43,7 +37,6 @@ namespace Palladium.ViewModels.CRM
         public delegate void dlgtOpenCustomerPickerFrom();
         public event dlgtOpenCustomerPickerFrom eventOpenCustomerPickerForm;
 
-        public delegate void dlgtOpenVendorPickerForm();
         public event dlgtOpenVendorPickerForm eventOpenVendorPickerForm;
 
         public delegate void dlgtOpenInventoryItemPickerFrom();
@@ -52,39 +45,30 @@ namespace Palladium.ViewModels.CRM
         public delegate void dlgtOpenProjectPickerFrom();
         public event dlgtOpenProjectPickerFrom eventOpenProjectPickerFrom;
 
-        public delegate void dlgtOpenAddForm();
         public event dlgtOpenAddForm eventOpenAddForm;
 
-        public delegate void dlgtOpenAddNotificationForm();
         public event dlgtOpenAddNotificationForm eventOpenAddNotificationForm;
 
-        public delegate void dlgtGetSelectedItemsFiles();
         public event dlgtGetSelectedItemsFiles eventGetSelectedItemsFiles;
 
         public delegate void dlgtOpenAddFormActivityCRM(bool isFormAdd);
         public event dlgtOpenAddFormActivityCRM eventOpenAddFormActivityCRM;
 
-        public delegate void dlgtOpenAddFormDashboardAction(bool flag);
         public event dlgtOpenAddFormDashboardAction eventOpenAddFormDashboardAction;
 
         public delegate void dlgtCloseAddFormCRMActivity();
         public event dlgtCloseAddFormCRMActivity eventCloseAddFormCRMActivity;
 
-        public delegate void dlgtOpenTransactionNoPickerForm();
         public event dlgtOpenTransactionNoPickerForm EventOpenTransactionNoPickerForm;
 
-        public delegate void dlgtOpenReportForm(Palladium.Entities.SysGeneratedReportsEntity SelectedReport);
         public event dlgtOpenReportForm eventOpenReportForm;
         public delegate void dlgtOpenAvailableCreditForm(CreditInfoViewModel creditInfoViewModelObj);
         public event dlgtOpenAvailableCreditForm EventOpenAvailableCredit;
 
-        public delegate void DlgtOpenAccountBalance(string code);
         public event DlgtOpenAccountBalance EventOpenAccountBalance;
 
-        public delegate void DlgtOpenOrdersCommand(string code);
         public event DlgtOpenOrdersCommand EventOpenOrders;
 
-        public delegate void DlgtOpenQuotesCommand(string code);
         public event DlgtOpenQuotesCommand EventOpenQuotes;
 
         public delegate void dlgtOpenAttchmentDailog();
@@ -96,10 +80,8 @@ namespace Palladium.ViewModels.CRM
         public delegate void DlgtOpenGoogleMapForm();
         public event DlgtOpenGoogleMapForm EventOpenGoogleMapForm;
 
-        public delegate void DlgtAddServiceableItemTypeUserControl(List<CRMItemTypeOptFieldsEntity> UserFieldList, List<InventoryEntity> serviceList, bool isBlding, List<CustomerContactsEntity> ctyList, List<AddressEntity> districtList, List<CityListEntity> UserWorkingCustomFields);
         public event DlgtAddServiceableItemTypeUserControl EventAddServiceableItemTypeUserControl;
 
-        public delegate void DlgtEnabledFieldTypesUserControl(List<string> EnabledNames);
         public event DlgtEnabledFieldTypesUserControl EventEnabledFieldTypesUserControl;
 
         public delegate void DlgtAddOpenUserControlForm();

@@ -14,8 +14,6 @@ using Palladium.Common.Enums;
 using Palladium.Reports;
 using Palladium.BusinessService;
 using GalaSoft.MvvmLight.CommandWpf;
-using Palladium.Entities.Common;
-using Palladium.Entities.Reporting;
 
 namespace Palladium.ViewModels.CRM
 {

@@ -12,7 +12,6 @@ using Palladium.DataAccess.Repository.CRM;
 using Palladium.Common.Enums;
 
 using GalaSoft.MvvmLight.Command;
-using Palladium.DataAccess.Repository.Common;
 using System.Windows;
 using Palladium.Common;
 using Palladium.ViewModels.HelperClasses;

@@ -14,8 +14,6 @@ using Palladium.Common.Helpers;
 using Palladium.Entities.CommonEntity;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
-using static Palladium.ViewModels.PO.PODocPickerViewModel;
-using Palladium.ViewModels.PO;
 using System.Text.RegularExpressions;
 using System.ComponentModel;
 
@@ -26,24 +24,19 @@ namespace Palladium.ViewModels.CRM
         #region Delegates
 
         public delegate void dlgtOpenAddForm(bool isEdit);
-        public delegate void dlgtOpenActivityAddFrom();
-        public delegate void dlgtOpenActivityGroupAddFrom();
-        public delegate void dlgtOpenAddFormActivityCRM(bool isEdit);
+
         public delegate void dlgtOpenAddFormDashboardAction(bool isEdit);
-        public delegate void dlgtCloseAddFormCRMActivity();
+
         public delegate List<string> dlgtGetSelectedItemsFiles();
         public delegate void DlgtAddServiceableItemTypeUserControl(bool isEditMode);
         public delegate void DlgtEnabledFieldTypesUserControl(bool isAdjust);
-        public delegate void DlgtAddOpenUserControlForm();
+
         public delegate void dlgtOpenAddNotificationForm(CRMActivityNotificationViewModel cRMActivityNotificationViewModel);
-        public delegate void dlgtOpenAttchmentDailog();
+
         public delegate void dlgtOpenReportForm(string formName);
-        public delegate void dlgtOpenAvailableCreditForm(CreditInfoViewModel formName);
-        public delegate bool dlgtOpenCustomerPickerFrom();
+
         public delegate bool dlgtOpenVendorPickerForm(VendorPickViewModel vendorPickViewModel);
-        public delegate bool dlgtOpenInventoryItemPickerFrom();
-        public delegate bool dlgtOpenProjectPickerFrom();
-        public delegate void dlgtOpenEnquiriesDailog(BrowserARViewModel browserARViewModels);
+
         public delegate bool dlgtOpenTransactionNoPickerForm(SalesDocPickerViewModel salesDocPickerViewModel = null, Workshop.WorkshopDocPickerViewModel workshopDocPickerViewModel = null, ARSalesTypeCRM aRSalesTypeCRM = ARSalesTypeCRM.NONE);
         public delegate void DlgtOpenOrdersCommand(string customerName);
         public delegate void DlgtOpenQuotesCommand(string customerName);
@@ -540,7 +533,7 @@ namespace Palladium.ViewModels.CRM
             obj.isCustomField = true;
             UserItemTypeFieldEntities.Add(obj);
         }
-        public delegate void DlgtOpenGoogleMapForm();
+
         /// <summary>
         /// Load Serviceable Item Fields
         /// </summary>

@@ -3,7 +3,6 @@ namespace Palladium.ViewModels.CRM
     using GalaSoft.MvvmLight.Command;
     using Palladium.DataAccess.Repository.CRM;
     using Palladium.Entities;
-    using Palladium.Model.Workshop;
     using Palladium.ViewModels.HelperClasses;
     using System;
     using System.Collections.ObjectModel;

@@ -23,15 +23,9 @@ using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using Palladium.Model.Services;
 using Palladium.Reports;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.CustomControls;
-using PallComLibSt;
-using Palladium.Model.Services.Budget;
-using Palladium.Entities.MasterBudget.BudgetingScreens;
-using Palladium.ViewModels.Budget;
-using Palladium.DataAccess.Repository.Budget;
 using Palladium.Report.CS;
 
 namespace Palladium.ViewModels.ControlPanel

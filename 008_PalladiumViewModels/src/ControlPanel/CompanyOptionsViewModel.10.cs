@@ -4,16 +4,10 @@ using System.Linq;
 using System.Collections.ObjectModel;
 using GalaSoft.MvvmLight;
 using System.Windows;
-using Palladium.Transactions;
 using Palladium.Common.Shared;
 using Palladium.Entities;
-using Palladium.Common.Framework;
 using Palladium.CustomControls;
-using Palladium.BusinessService.Transactions;
 using Palladium.BusinessService;
-using Palladium.BusinessService.ClientHandler.Users;
-using Palladium.Common.AppHelpers;
-using Palladium.BusinessService.ClientHandler.CompanyOptions;
 using Palladium.Common.Helpers;
 using Palladium.ViewModels.HelperClasses;
 
@@ -21,49 +15,8 @@ namespace Palladium.ViewModels.ControlPanel
 {
     public partial class CompanyOptionsViewModel : BaseViewModel
     {
+
         #region properties
-        public ObservableCollection<OptLineFieldEntity> APOptLineFieldEntities { get; set; }
-        public ObservableCollection<OptLineFieldEntity> AROptLineFieldEntities { get; set; }
-        public bool LaunchLinkedAccount;
-        public ObservableCollection<DepositSlipsDEntity> DepositSlipsDEntityEntities { get; set; }
-        public ObservableCollection<OptLineFieldListEntity> OptFieldListEntities { get; set; }
-        public ObservableCollection<OptLineFieldListEntity> AROptFieldListEntities { get; set; }
-        public ObservableCollection<OptLineFieldListEntity> DuplicateOptFieldListEntities { get; set; }
-        public ObservableCollection<OptLineFieldListEntity> AllOptLineFieldListEntities { get; set; }
-        public ObservableCollection<OptLineFieldListEntity> DuplicateAROptFieldListEntities { get; set; }
-        public CoOptEntity CoOptEntity { get; set; }
-        public OptLineFieldEntity OptLineFieldEntity { get; set; }
-        public OptLineFieldEntity AROptLineFieldEntity { get; set; }
-        public OptLineFieldEntity SelectedOptLineFieldEntity { get; set; }
-        public OptLineFieldEntity SelectedAROptLineFieldEntity { get; set; }
-        public OptLineFieldListEntity OptLineFieldListEntity { get; set; }
-        public OptLineFieldListEntity AROptLineFieldListEntity { get; set; }
-        public OptLineFieldListEntity SelectedOptLineFieldListEntity { get; set; }
-        public OptLineFieldListEntity ARSelectedOptLineFieldListEntity { get; set; }
-        public DepositSlipsDEntity SelectedDepositSlipsDEntity { get; set; }
-        public bool IsOptLineFieldEdit { get; set; }
-        public bool IsAROptLineFieldEdit { get; set; }
-        public bool IsOptLineFieldListEdit { get; set; }
-        public bool IsAROptLineFieldListEdit { get; set; }
-        public bool IsOKButtonEnabled { get; set; }
-        public decimal Denom { get; set; }
-        public string DenomName { get; set; }
-        public bool APAddFieldGBVisibility { get; set; }
-        public bool ARAddFieldGBVisibility { get; set; }
-        public bool APDropDownFieldVisibility { get; set; }
-        public bool ARDropDownFieldVisibility { get; set; }
-        public bool APDropDownFieldAddVisibility { get; set; }
-        public bool ARDropDownFieldAddVisibility { get; set; }
-        public bool APDropDownListGridAddVisibility { get; set; }
-        public bool ARDropDownListGridAddVisibility { get; set; }
-        public bool IsAPAddFieldOpen { get; set; }
-        public bool IsARAddFieldOpen { get; set; }
-        public bool IsAPAddFieldClosed { get; set; }
-        public bool IsARAddFieldClosed { get; set; }
-        public bool IsAPAddDropDownFieldOpen { get; set; }
-        public bool IsARAddDropDownFieldOpen { get; set; }
-        public bool IsAPAddDropDownFieldClosed { get; set; }
-        public bool IsARAddDropDownFieldClosed { get; set; }
         #endregion
 
         #region methods

@@ -7,12 +7,9 @@ using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Queries;
 using Palladium.DataAccess.Repository.CommonAccess;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using Palladium.Entities.CommonEntities;
-using Palladium.ViewModels.Common;
 
 namespace Palladium.ViewModels.ControlPanel
 {

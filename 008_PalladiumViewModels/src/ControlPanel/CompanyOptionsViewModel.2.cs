@@ -4,11 +4,6 @@ namespace Palladium.ViewModels.ControlPanel
     using Palladium.DataAccess.Repository.ControlPanel;
     using System.Collections.ObjectModel;
     using System.ServiceModel;
-    using PallCommonLibrary.WCF.BusinessService.ControlPanel;
-    using PallCommonLibrary.WCF.EntitiesModel.ControlPanel;
-    using Palladium.Model.ControlPanel.Application;
-    using PallCommonLibraryApplication.Common;
-    using PallComLibSt.Common;
 
     public partial class CompanyOptionsViewModel : BaseViewModel
     {

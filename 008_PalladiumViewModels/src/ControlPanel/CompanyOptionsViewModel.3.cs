@@ -4,16 +4,8 @@ using GalaSoft.MvvmLight.Messaging;
 using GalaSoft.MvvmLight.Threading;
 using Palladium.Model;
 using GalaSoft.MvvmLight;
-using Palladium.Messaging;
 using System.Windows.Forms;
-using Palladium.Common.Controls;
 using Palladium.Constants;
-using Palladium.UI;
-using Palladium.BusinessService.Interfaces;
-using PallComLibDB;
-using Palladium.Model.CustomSerialization;
-using Palladium.BusinessUI.Interfaces;
-using Palladium.BusinessService.Implementations;
 
 namespace Palladium.ViewModels.ControlPanel
 {

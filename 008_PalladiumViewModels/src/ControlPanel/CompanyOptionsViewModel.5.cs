@@ -1,12 +1,5 @@
 using Palladium.Common.Helpers;
-using Palladium.CustomControls.UserControls;
-using Palladium.CustomControls.Windows;
 using Palladium.DataAccess.Repository;
-using Palladium.Entities.Dictionaries;
-using Palladium.Entities.Options;
-using Palladium.Entities.Payment;
-using Palladium.Entities.Product;
-using Palladium.ViewModels.Helpers;
 using System.Windows;
 
 namespace Palladium.ViewModels.ControlPanel

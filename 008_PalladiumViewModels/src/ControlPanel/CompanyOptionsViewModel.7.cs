@@ -2,13 +2,10 @@ using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Resources;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using Palladium.Reports.Entities;
-using Palladium.Reports.Managers;
 using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;
@@ -19,7 +16,6 @@ using System.Reflection;
 using System.Runtime.CompilerServices;
 using System.Threading.Tasks;
 using System.Windows;
-using Palladium.ViewModels.Sales;
 using Palladium.ViewModels.Inventory;
 
 

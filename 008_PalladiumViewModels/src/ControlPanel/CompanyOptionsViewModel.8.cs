@@ -2,25 +2,16 @@ using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
 using Microsoft.VisualBasic;
 using Palladium.Common.Helpers;
-using Palladium.Common.IO.Exporter;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
-using Palladium.ViewModels.Common;
-using PallComLibDB.Common;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Web.Script.Serialization;
 using System.Windows;
-using Palladium.Common.Helpers.PrintPDF;
-using Palladium.Common.Shared.Printing;
-using Palladium.Model.Common;
-using Palladium.Model.Base;
-using Palladium.Model.Common.DataContacts;
-using Palladium.Model.CashRecipts;
 
 namespace Palladium.ViewModels.ControlPanel
 {

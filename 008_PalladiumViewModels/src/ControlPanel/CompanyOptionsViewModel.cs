@@ -9,19 +9,13 @@ using DevExpress.Xpf.Grid;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
 using Palladium.Common;
-using Palladium.Common.CommonCollections;
-using Palladium.Common.Entities;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.CollectionClass.ControlPanel;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.POSPro;
 using Palladium.Common.Shared;
 using System.Windows.Forms;
 using Palladium.BusinessService;
-using PallComLibSt;
-using Palladium.ViewModels.AR;
 
 namespace Palladium.ViewModels.ControlPanel
 {
@@ -288,7 +282,6 @@ namespace Palladium.ViewModels.ControlPanel
             set { _optLineFieldEntities = value; RaisePropertyChanged(() => OptLineFieldEntities); }
         }
 
-        private ObservableCollection<OptLineFieldEntity> _apOptLineFieldEntities;
         #region Items Events 
         public event DlgtOpenCustomerPickerForm EventOpenCustomerPickerForm;
         public event DlgtOpenInvLocationPickerForm EventOpenInvLocationPickerForm;

@@ -4,7 +4,6 @@ using GalaSoft.MvvmLight.Command;
 using System.Collections.ObjectModel;
 using Palladium.CustomControls;
 using System.Data;
-using Palladium.DataAccess.Repository.Reports.Sales;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
 using System.Collections.Generic;

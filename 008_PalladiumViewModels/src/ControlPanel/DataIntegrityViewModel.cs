@@ -13,9 +13,8 @@ using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Common.Shared;
-using Palladium.Common.Entities.Language;
 
-using NorreLio.Palladium.Common.Database;
+using Palladium.Common.Database;
 using NorreLio.Palladium.Common.Settings;
 using DevExpress.Data;
 

@@ -4,13 +4,10 @@ using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel;
-using Palladium.DataAccess.Repository.ReportSimple;
 using Palladium.Entities.ControlPanel;
 using System;
 using System.Collections.ObjectModel;
-using Palladium.Common.Enums.ControlPanel;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Entities.Transaction;
 using Palladium.DataAccess.Repository.Inventory;
 
 namespace Palladium.ViewModels.ControlPanel

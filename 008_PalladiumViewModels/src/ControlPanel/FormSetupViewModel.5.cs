@@ -1,7 +1,6 @@
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Shared;
-using Palladium.Common.Logging;
 using System;
 using Microsoft.VisualBasic;
 using Palladium.CustomControls;

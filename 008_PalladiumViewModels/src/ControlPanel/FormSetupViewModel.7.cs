@@ -11,7 +11,6 @@ namespace Palladium.ViewModels.ControlPanel
     using Palladium.Entities;
     using Palladium.Reports;
     using Palladium.ViewModels.HelperClasses;
-    using Palladium.ViewModels.Notification;
     using System;
     using System.Collections.Generic;
     using System.Collections.ObjectModel;

@@ -5,7 +5,6 @@ using System.Data.SqlClient;
 using System.Linq;
 using System.Threading.Tasks;
 using Palladium.DataAccess;
-using Palladium.DataAccess.DBO;
 using Palladium.Entities;
 using Palladium.CustomControls;
 using System.Windows;

@@ -12,7 +12,6 @@ using Palladium.BusinessService;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel;
-using Palladium.DataAccess.Repository.Tx;
 using Palladium.Entities;
 using PVector = Palladium.BusinessService.Vector;
 using Palladium.Entities.ControlPanel;

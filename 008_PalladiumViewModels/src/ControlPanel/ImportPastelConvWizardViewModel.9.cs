@@ -6,7 +6,6 @@ using GalaSoft.MvvmLight.Command;
 using Palladium.Entities;
 using System.Windows;
 using Palladium.Common.Enums;
-using Palladium.Common.Exceptions;
 using System.Collections.Generic;
 using NorreLio.Palladium.Common.Settings;
 using System.Data.SqlClient;
@@ -14,12 +13,10 @@ using Palladium.Model;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Microsoft.Win32;
-using NorreLio.PallCom;
 using Palladium.Common;
 using Palladium.CustomControls;
-using Palladium.DataAccess.TransactionProcessor;
-using Converter = Palladium.Common.Settings.Converter;
-using NorreLio.Palladium.Common.Helpers;
+using Converter = NorreLio.Palladium.Common.Settings.Converter;
+using Palladium.Common.Helpers;
 
 namespace Palladium.ViewModels.ControlPanel
 {

@@ -1,15 +1,12 @@
 using System;
 using System.Collections.ObjectModel;
 using System.Windows;
-using Palladium.Common.NotificationService;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
 using Palladium.Entities.ControlPanel;
 using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight;
-using CallC;
-using PalComStringsDLL;
 using Palladium.Common;
 using Palladium.DataAccess;
 using System.Windows.Controls;
@@ -22,21 +19,10 @@ using GalaSoft.MvvmLight.Views;
 using Microsoft.Practices.ServiceLocation;
 using Newtonsoft.Json;
 using Palladium.CustomControls;
-using Palladium.Entities.Inquiries;
 using Palladium.Entities.Inventory;
-using Palladium.Entities.Journals;
-using Palladium.Entities.Orders;
-using Palladium.Entities.Payables;
-using Palladium.Entities.Receivables;
-using Palladium.ViewModels.Inquiries;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.Journals;
-using Palladium.ViewModels.Orders;
-using Palladium.ViewModels.Payables;
-using Palladium.ViewModels.Receivables;
 using WinForms = System.Windows.Forms;
 using System.Windows.Ink;
-using Palladium.Common.Reports;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Reports;
 
@@ -123,33 +109,16 @@ namespace Palladium.ViewModels.ControlPanel
         private Palladium.Entities.UtilityTermsEntity _selectedUtilityTermsEntity;
         private Palladium.Entities.UtilityAccountEntity _selectedUtilityAccountEntityAccountsPayable;
         private Palladium.Entities.UtilityAccountEntity _selectedUtilityAccountEntityAccountsReceivable;
-        #endregion
-        #endregion
 
+        #endregion
+        #endregion
         #region Events
-        /// <summary>
-        /// Raised to ask the owning view to close the wizard. The view model holds no window
-        /// reference, so closing only happens if the view has subscribed.
-        /// </summary>
-        public delegate void dlgtImportPastelConv();
         public event dlgtImportPastelConv eventCloseImportPastelConv;
 
-        /// <summary>
-        /// These parameterless events let the view open picker forms and focus grid cells. Both are
-        /// view concerns that the view model cannot reach directly.
-        /// </summary>
-        public delegate void dlgtOpenAccountPickerForm();
         public event dlgtOpenAccountPickerForm eventOpenAccountPicker;
 
-        /// <summary>
-        /// Handlers of this delegate return a cell index to the view model. The event is multicast,
-        /// so when several handlers are attached only the value from the last one invoked comes
-        /// back. With no handler attached the event is null and must not be invoked.
-        /// </summary>
-        public delegate int dlgtGetIndexOfCell();
         public event dlgtGetIndexOfCell EventGetIndexOfCell;
 
-        public delegate void dlgtFocussedGridCell();
         public event dlgtFocussedGridCell EventFocussedGridCell;
 
         /// <summary>
@@ -158,26 +127,21 @@ namespace Palladium.ViewModels.ControlPanel
         /// from the main grid's.
         /// </summary>
         public event dlgtGetIndexOfCell EventGetIndexOfCellMapTaxCode;
-        public delegate int dlgtGetIndexOfCellUtilitySetService();
+
         public event dlgtGetIndexOfCellUtilitySetService EventGetIndexOfCellUtilitySetService;
-        public delegate int dlgtGetIndexOfCellUtilitySetInv();
+
         public event dlgtGetIndexOfCellUtilitySetInv EventGetIndexOfCellUtilitySetInv;
-        public delegate void dlgtOpenCenterPickerForm();
+
         public event dlgtOpenCenterPickerForm EventOpenCenterPickerForm;
 
-        public delegate void dlgtFocussedProjectGridCell();
         public event dlgtFocussedProjectGridCell EventFocussedProjectGridCell;
 
-        public delegate int dlgtGetProjectIndexOfCell();
         public event dlgtGetProjectIndexOfCell EventGetProjectIndexOfCell;
 
-        public delegate void dlgtOpenTermsPickerForm();
         public event dlgtOpenTermsPickerForm EventOpenTermsPickerForm;
 
-        public delegate int dlgtGetTermstIndexOfCell();
         public event dlgtGetTermstIndexOfCell EventGetTermsIndexOfCell;
 
-        public delegate void dlgtFocussedTermsGridCell();
         public event dlgtFocussedTermsGridCell EventFocussedTermsGridCell;
 
         #endregion

@@ -11,7 +11,6 @@ using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using PallComLibDb.Entities.Label;
 using Microsoft.Win32;
 using System.Windows.Forms;
 using System.Threading.Tasks;

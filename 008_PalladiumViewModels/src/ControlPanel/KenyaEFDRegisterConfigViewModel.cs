@@ -8,7 +8,6 @@ using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.CommonAccess;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using Palladium.ViewModels.Common;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -27,9 +27,8 @@ using System.Xml.Serialization;
 using System.Xml.Linq;
 using DevExpress.Spreadsheet;
 using Palladium.Common;
-using Palladium.ViewModels.Navigation;
 using System.Windows.Threading;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using static Palladium.Common.Shared.SystemVariables;
 
 #endregion

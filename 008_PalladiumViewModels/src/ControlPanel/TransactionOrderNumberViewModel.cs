@@ -9,9 +9,6 @@ using GalaSoft.MvvmLight.Command;
 using Palladium.DataAccess.Repository.CommonAccess;
 using Palladium.Entities;
 using Palladium.ViewModels;
-using Palladium.Reports.ViewModels;
-using GlobalLib.Security.Sys_User_Mgnt;
-using GlobalLib.Security.Sys_Utilitiy;
 using Palladium.Common.Enums;
 
 namespace Palladium.ViewModels.ControlPanel

@@ -1,7 +1,7 @@
 using GalaSoft.MvvmLight.Command;
-using Palladium.Common.Enums.AssetEnums;
+using static Palladium.Common.Enums.AssetEnums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.FixedAssets;

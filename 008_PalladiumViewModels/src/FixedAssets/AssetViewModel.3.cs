@@ -4,22 +4,18 @@ using System.Collections.ObjectModel;
 using Palladium.DataAccess.Repository;
 using GalaSoft.MvvmLight.Command;
 using Palladium.Entities;
-using PallComLibSt;
 using Palladium.DataAccess.Repository.FixedAssets;
 using Palladium.DataAccess.Repository.ControlPanel;
 using System.Windows;
-using Palladium.Helpers;
 using Palladium.Reports;
 using Palladium.Report.CS;
-using PallComLibTx;
 using Microsoft.Win32;
 
 namespace Palladium.ViewModels.FixedAssets
 {
     public partial class AssetViewModel : BaseViewModel
     {
-        private string _depreciationFromToolTip;
-        private bool _isMulitiImageAllow;
+
 
         /// <summary>
         /// Bound to whether the location tab can be used. DisabledTabMessage carries the text shown

@@ -11,25 +11,11 @@ using GalaSoft.MvvmLight.Command;
 using GrapeCity.ActiveReports;
 using Newtonsoft.Json;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Database;
-using Palladium.DataAccess.Database.FixedAssets;
 using Palladium.Entities;
-using Palladium.Model.CachedModels;
-using Palladium.Report.CS.ExportExcel;
-using Palladium.Report.CS.NoFilteringExportDialog;
-using Palladium.Report.CS.PrepareReportForPrinting;
-using Palladium.Report.CS.RestfulHttpsServices;
-using Palladium.Report.CS.SecuredExportDialog;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.HelperClasses.ExtensionMethords;
-using Palladium.ViewModels.Mvvm;
-using Palladium.ViewModels.Views.Security;
-using PallComLibSt;
-using PallComLibSt.Common;
-using PallComLibSt.Utils;
 
 namespace Palladium.ViewModels.FixedAssets
 {

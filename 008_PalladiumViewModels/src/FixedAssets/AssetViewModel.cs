@@ -10,12 +10,9 @@ using GrapeCity.ActiveReports.Document;
 using Palladium.Common;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.ControlPanel;
-using Palladium.DataAccess.Repository.FixedAsset;
 using Palladium.DataAccess.Repository.FixedAssets;
 using Palladium.Entities;
 using Palladium.Reports;
-using Palladium.Reports.Asset;
-using Palladium.Reports.Asset.ActiveReports_FixedAsset;
 using Reports = Palladium.Entities.Reports;
 
 namespace Palladium.ViewModels.FixedAssets

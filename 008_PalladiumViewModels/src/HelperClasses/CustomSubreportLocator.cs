@@ -2,7 +2,7 @@ using GrapeCity.ActiveReports.Extensibility;
 using GrapeCity.ActiveReports;
 using System;
 using System.IO;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using System.Xml;
 using System.Reflection;
 

@@ -1,4 +1,4 @@
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using System;
 using System.Net;
 using System.Net.Sockets;

@@ -6,7 +6,6 @@ using System.Data;
 using System.Linq;
 using Palladium.Common;
 using Palladium.Common.Shared;
-using Palladium.Common.WarningTypes;
 using Palladium.Common.Helpers;
 using Palladium.DataAccess.Repository;
 using System.Xml;

@@ -4,7 +4,6 @@ using NorreLio.Palladium.Common.Settings;
 using System;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using Palladium.Common.Switch;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
@@ -13,9 +12,8 @@ using Palladium.Common.Helpers;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Enums;
 using System.Threading.Tasks;
-using Palladium.Entities.Common;
 using Palladium.CustomControls;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>

@@ -6,7 +6,6 @@ using System.Threading.Tasks;
 using Palladium.Entities;
 using System.Collections.ObjectModel;
 using Palladium.DataAccess.Repository.SMS;
-using Palladium.ViewModels.SMSGATE;
 using Microsoft.VisualBasic;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;

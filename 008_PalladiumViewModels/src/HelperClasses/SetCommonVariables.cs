@@ -5,17 +5,12 @@ using System.Reflection;
 using System.Data;
 using Palladium.Common.Shared;
 using Process = System.Diagnostics.Process;
-using PalLang = Palladium.Common.Shared.Constants.PalLang;
-using PalColumns = Palladium.Common.Shared.Constants.PalColumns;
 using Res = Palladium.Common.Shared.ResourceStrings;
 using System.Diagnostics;
-using Palladium.Common.Shared.Constants;
 using System.ServiceModel;
 using System.Reflection;
-using Palladium.BusinessService.DataServiceReference;
 using Palladium.Common.Helpers;
 using Palladium.BusinessService;
-using Palladium.Common.MenuOptionHelper;
 using Palladium.DataAccess.Repository.ControlPanel;
 
 namespace Palladium.ViewModels.HelperClasses

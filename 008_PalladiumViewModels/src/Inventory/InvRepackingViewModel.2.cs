@@ -1,6 +1,5 @@
 using Microsoft.Practices.ServiceLocation;
 using Palladium.Common.Enums;
-using Palladium.Common.HelperClasses;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;

@@ -10,13 +10,9 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Logging;
 using Palladium.Entities;
 using Palladium.Entities.Inventory;
-using Palladium.Entities.PurchaseOrders;
 using Palladium.Model;
-using Palladium.Model.Models;
-using Palladium.Reports.Reports;
 
 namespace Palladium.ViewModels.Inventory
 {

@@ -11,7 +11,6 @@ using NorreLio.Palladium.Common.Settings;
 
 using Palladium.Entities;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.Interface;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Entities.Inventory;
 using Palladium.Common.Enums;
@@ -178,19 +177,15 @@ namespace Palladium.ViewModels.Inventory
         public delegate void DlgtFocusedRepackItemGridCell(int row, string fieldName);
         public delegate bool DlgtGridLastRowFocus(bool isOriginal);
 
-        public delegate void DlgtCloseForm();
-        public delegate bool DlgtCommentFocus();
         public delegate void DlgtOpenFileBrowserForm(FileBrowserTransactionTypes transType, string tempGuid);
-        public delegate bool DlgtOpenInvDocPickerForm(InvDocPickerViewModel invDocPickerViewModel);
+
         public delegate bool DlgtOpenInventoryLocationPicker(int row, string partNumber, bool isShowWarehousesOnly, int itemServJourType);
         public delegate bool DlgtOpenInventoryPickerForm(int row, string fieldName, InventoryPickerViewModel inventoryPickerViewModel);
-        public delegate void DlgtOpenProjectAllocationForm(ProjectAllocationType allocationtype);
+
         public delegate bool DlgtOpenSerialNumbers(SerialNumbersPickersViewModel serialNumberViewModel);
-        public delegate void DlgtOpenUserEnteredForm(string user, DateTime entryDate);
-        public delegate void DlgtOriginalItemsGetIndexOfCell();
-        public delegate void DlgtRepackItemsGetIndexOfCell();
+
         public delegate void DlgtSetCursor(bool isWait);
-        public delegate void DlgtSetForeColor();
+
 
         #endregion
 

@@ -8,30 +8,19 @@ using DevExpress.Mvvm.UI;
 using DevExpress.Spreadsheet;
 using GalaSoft.MvvmLight.Command;
 using Palladium.Common.Enums;
-using Palladium.Common.Settings.JobsPosting.Payrolls;
+using NorreLio.Palladium.Common.Settings.JobsPosting.Payrolls;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.Inventory;
-using Palladium.Entities.Shared;
 using System.Linq.Expressions;
 using DevExpress.Mvvm.DataAnnotations;
 using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Docking;
 using DevExpress.Xpf.Grid;
-using PalComLib.DateTime;
-using PalComLib.OleDb;
-using PalComLib.Serialization;
-using PalComLib.Errors;
-using PalComLib.FileSystem;
 using Palladium.Common;
-using Palladium.Common.Modularity;
-using Palladium.Common.Modularity.Actions.Foundation;
-using Palladium.Reports.Inventory;
-using PalComLibTx.Reports;
-using PalComLib.Controls.Dialog;
 using NorreLio.Palladium.Common.Settings;
 using System.Windows.Forms;
 using Timer = System.Timers.Timer;
@@ -605,7 +594,6 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtOriginalItemsGetIndexOfCell EventOriginalItemsGetIndexOfCell;
 
-        public delegate bool DlgtOpenInventoryPickerForm(InventoryPickerViewModel inventoryPickerViewModel);
 
         public event DlgtOpenInventoryPickerForm EventOpenInventoryPickerForm;
 
@@ -613,16 +601,12 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtRepackItemsGetIndexOfCell EventRepackItemsGetIndexOfCell;
 
-        public delegate InvLocationPickerEntity DlgtOpenInventoryLocationPicker(InvLocationPickerViewModel invLocationPickerViewModel);
 
         public event DlgtOpenInventoryLocationPicker EventOpenInventoryLocationPicker;
 
-        public delegate void DlgtFocusedOriginalItemGridCell(int intRepackingItemsGridFocusedRowIndex,
-            int intFocusedOriginalItemDataColIndex);
 
         public event DlgtFocusedOriginalItemGridCell EventFocusedOriginalItemGridCell;
 
-        public delegate void DlgtFocusedRepackItemGridCell(int intRepackedItemsGridFocusedRowIndex,int intFocusedRepackItemDataColIndex);
 
         public event DlgtFocusedRepackItemGridCell EventFocusedRepackItemGridCell;
 
@@ -630,11 +614,9 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtSetForeColor EventSetForecolor;
 
-        public delegate bool DlgtOpenSerialNumbers(SerialNumberViewModel viewModel);
 
         public event DlgtOpenSerialNumbers EventOpenSerialNumbers;
 
-        public delegate bool DlgtOpenFileBrowserForm(FileBrowserViewModel fileBrowserViewModel);
 
         public event DlgtOpenFileBrowserForm EventOpenFileBrowserForm;
 
@@ -646,7 +628,6 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtOpenUserEnteredForm EventOpenUserEnteredForm;
 
-        public delegate void DlgtSetCursor(CursorTypes cursor);
 
         public event DlgtSetCursor EventSetCursor;
 
@@ -654,7 +635,6 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtCloseForm EventCloseForm;
 
-        public delegate void DlgtGridLastRowFocus(GridControl dgInvAdjust, int colIndex);
 
         public event DlgtGridLastRowFocus EventGridLastrowFocus;
 

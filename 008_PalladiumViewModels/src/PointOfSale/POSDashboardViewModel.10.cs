@@ -6,7 +6,6 @@ using System.Threading.Tasks;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Messaging;
-using Palladium.BusinessService.PointOfSale;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
@@ -15,20 +14,14 @@ using NorreLio.Palladium.Common.Settings;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities;
-using Palladium.Entities.Common;
-using Palladium.Entities.TransactionManagement;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.AccountsReceivable;
-using Palladium.Services.SynchService;
 using GalaSoft.MvvmLight.Threading;
 using CommonProperties = Palladium.ViewModels.HelperClasses.CommonProperties;
 using System.Windows.Forms;
 using Palladium.Entities.CommonEntity;
 using GalaSoft.MvvmLight.Ioc;
 using Microsoft.Practices.ServiceLocation;
-using Palladium.DataAccess.Repository.Sales;
-using Palladium.DataAccess.Repository.InventoryControl;
-using Palladium.DataAccess.Repository.Reports.SalesReport;
 using System.Media;
 
 namespace Palladium.ViewModels.PointOfSale

@@ -11,12 +11,10 @@ namespace Palladium.ViewModels.PointOfSale
 
     using Palladium.ViewModels.HelperClasses;
     using ViewModels;
-    using Confirmation;
     using DataAccess.Repository.PointOfSale;
     using DataAccess.Repository.AccountsReceivable;
     using Palladium.Common.Shared;
     using Palladium.Common.Helpers;
-    using CustomView;
     using System.Threading.Tasks;
     using NorreLio.Palladium.Common.Tax;
     using NorreLio.Palladium.Common.Settings;

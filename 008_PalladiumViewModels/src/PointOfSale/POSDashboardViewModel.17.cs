@@ -10,44 +10,22 @@ using Palladium.Common.Helpers;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.DataAccess.Repository;
-using Palladium.UI.Views.PointOfSale;
 using Palladium.Common;
-using Palladium.UI.Views;
 using Palladium.Report.CS;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Administration;
-using Palladium.DataAccess.Repository.Interop;
 using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities.PointOfSale;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.DataAccess.Repository.InventoryControl;
-using Palladium.Model.Entities;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.ViewModels.Accounts;
-using Palladium.UI.Views.AccountsPayable;
-using Palladium.UI.Views.AccountsReceivable;
-using Palladium.Service;
-using Palladium.Service.Module.Interop;
-using Palladium.UI.Reports;
-using Palladium.Service.Module.EmailOperations;
-using Palladium.Service.Interfaces;
-using NorreLio.Palladium.Report.CS;
-using Palladium.UI.Controls.POSItemPanel;
+using Palladium.Report.CS;
 using Palladium.Common.Enums;
-using Palladium.UI.Views.InventoryControl;
-using Palladium.UI.Controls.DiscountControls;
 using System.Data;
 using GalaSoft.MvvmLight.Command;
 using GrapeCity.ActiveReports.Viewer.Win.Internal;
-using Palladium.Entities.ServiceDesk.Contracts;
-using Palladium.UI.Views.ServiceDesk.Contracts;
-using Palladium.DataAccess.Repository.ServiceDesk.Contracts;
-using Palladium.ViewModels.InventoryControl;
 using Palladium.BusinessService;
 using Palladium.BusinessService.HelperService;
 
-using Palladium.DataAccess.Repository.ServiceDesk.AssetRegister;
 
 namespace Palladium.ViewModels.PointOfSale
 {

@@ -26,12 +26,8 @@ using Palladium.Reports;
 using Palladium.BusinessService;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.Common.Popups;
 using Palladium.Common.Helpers; 
 using Palladium.Model;
-using Palladium.Model.Common;
-using Palladium.Model.POS;
-using Palladium.Model.Query;
 using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.ViewModels.PointOfSale

@@ -9,8 +9,6 @@ namespace Palladium.ViewModels.PointOfSale
     {
 
         #region Health Status
-
-        private int _offlinePeriodHours;
         /// <summary>
         /// This is a plain value with no validation. Negative or zero hours are stored as given.
         /// </summary>
@@ -24,11 +22,8 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-
-
         #endregion
         #region Drawer
-        private string _drawerDateToday;
 
         /// <summary>
         /// This is held as text, not as a DateTime, so no parsing or formatting happens in the view
@@ -45,7 +40,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _drawerCash;
 
         /// <summary>
         /// The drawer cash amount is stored as a preformatted string, not as a decimal, so it is
@@ -60,9 +54,8 @@ namespace Palladium.ViewModels.PointOfSale
                 RaisePropertyChanged(() => DrawerCash);
             }
         }
-        #endregion
 
-        private string _title;
+        #endregion
         public string Title
         {
             get { return _title; }
@@ -73,7 +66,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _recordTitle;
         public string RecordTitle
         {
             get { return _recordTitle; }
@@ -84,7 +76,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _modeTitle;
         public string ModeTitle
         {
             get { return _modeTitle; }
@@ -95,9 +86,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-
-
-        private bool _isCNReasonVisible;
         public bool IsCNReasonVisible
         {
             get { return _isCNReasonVisible; }
@@ -108,11 +96,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// This string property is separate from the IsCNReasonVisible flag. Writing one does not
-        /// update the other.
-        /// </summary>
-        private string _cNReasonVisiblilty;
         public string CNReasonVisiblilty
         {
             get { return _cNReasonVisiblilty; }
@@ -122,11 +105,7 @@ namespace Palladium.ViewModels.PointOfSale
                 RaisePropertyChanged(() => CNReasonVisiblilty);
             }
         }
-        /// <summary>
-        /// The credit-note reason text. It is kept whether or not either visibility property is
-        /// set.
-        /// </summary>
-        private string _cNReason;
+
         public string CNReason
         {
             get { return _cNReason; }
@@ -138,7 +117,6 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
         #region Invoice
-        private bool _isInvoiceChecked;
         public bool IsInvoiceChecked
         {
             get { return _isInvoiceChecked; }
@@ -188,10 +166,9 @@ namespace Palladium.ViewModels.PointOfSale
             // enabled must set IsConvertEnable after the mode changes.
             IsConvertEnable = false;
         }
-        #endregion
 
+        #endregion
         #region Order
-        private bool _isOrderChecked;
         public bool IsOrderChecked
         {
             get { return _isOrderChecked; }
@@ -224,10 +201,9 @@ namespace Palladium.ViewModels.PointOfSale
 
             IsConvertEnable = false;
         }
-        #endregion
 
+        #endregion
         #region Lay By
-        private bool _isLBChecked;
         public bool IsLBChecked
         {
             get { return _isLBChecked; }
@@ -257,10 +233,9 @@ namespace Palladium.ViewModels.PointOfSale
             }
             IsConvertEnable = false;
         }
-        #endregion
 
+        #endregion
         #region Quote
-        private bool _isQuoteChecked;
         public bool IsQuoteChecked
         {
             get { return _isQuoteChecked; }
@@ -292,10 +267,9 @@ namespace Palladium.ViewModels.PointOfSale
             }
             IsConvertEnable = false;
         }
-        #endregion
 
+        #endregion
         #region ConvertEnabledDisabled
-        private bool _isOrderEnabled;
         public bool IsOrderEnabled
         {
             get { return _isOrderEnabled; }
@@ -306,7 +280,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isQuoteEnabled;
         public bool IsQuoteEnabled
         {
             get { return _isQuoteEnabled; }
@@ -317,7 +290,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isLaybyEnabled;
         public bool IsLaybyEnabled
         {
             get { return _isLaybyEnabled; }
@@ -328,10 +300,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// This is a bool despite its name, so the view must convert it to a Visibility value.
-        /// </summary>
-        private bool _isLaybyVisibility;
         public bool IsLaybyVisibility
         {
             get { return _isLaybyVisibility; }
@@ -342,7 +310,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isConvertOrderEnabled;
         public bool IsConvertOrderEnabled
         {
             get { return _isConvertOrderEnabled; }
@@ -353,7 +320,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isConvertLaybyEnabled;
         public bool IsConvertLaybyEnabled
         {
             get { return _isConvertLaybyEnabled; }
@@ -364,7 +330,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isConvertQuoteEnabled;
         public bool IsConvertQuoteEnabled
         {
             get { return _isConvertQuoteEnabled; }
@@ -375,7 +340,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isPayoutsEnabled;
         public bool IsPayoutsEnabled
         {
             get { return _isPayoutsEnabled; }
@@ -386,7 +350,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isAccountPaymentEnabled;
         public bool IsAccountPaymentEnabled
         {
             get { return _isAccountPaymentEnabled; }
@@ -397,7 +360,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isBOMEnabled;
         public bool IsBOMEnabled
         {
             get { return _isBOMEnabled; }
@@ -407,11 +369,9 @@ namespace Palladium.ViewModels.PointOfSale
                 RaisePropertyChanged(() => IsBOMEnabled);
             }
         }
+
         #endregion
-
         #region SerialLotNo
-
-        private bool _isSerialLotEnabled;
         public bool IsSerialLotEnabled
         {
             get { return _isSerialLotEnabled; }
@@ -422,11 +382,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Replacing the collection notifies bindings. Item changes are reported by the
-        /// ObservableCollection itself.
-        /// </summary>
-        private ObservableCollection<SerialNumberEntity> _serialNumbersEntities;
         public ObservableCollection<SerialNumberEntity> SerialNumbersEntities
         {
             get { return this._serialNumbersEntities; }
@@ -435,7 +390,7 @@ namespace Palladium.ViewModels.PointOfSale
                 _serialNumbersEntities = value; RaisePropertyChanged(() => SerialNumbersEntities);
             }
         }
-        private bool _isSerialOrLotVisible;
+
         public bool IsSerialOrLotVisible
         {
             get { return _isSerialOrLotVisible; }
@@ -445,10 +400,9 @@ namespace Palladium.ViewModels.PointOfSale
                 RaisePropertyChanged(() => IsSerialOrLotVisible);
             }
         }
-        #endregion
 
+        #endregion
         #region change prices
-        private bool _isCanChangePrice;
         public bool IsCanChangePrice
         {
             get { return _isCanChangePrice; }
@@ -459,7 +413,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isPOSEditDiscountEnabled;
         public bool IsPOSEditDiscountEnabled
         {
             get { return _isPOSEditDiscountEnabled; }
@@ -470,11 +423,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The field name casing differs from the other fields, but the property name is what
-        /// bindings use.
-        /// </summary>
-        private bool _IsEditUpdateButtonEnabled;
 
 
         public bool IsEditUpdateButtonEnabled
@@ -483,11 +431,8 @@ namespace Palladium.ViewModels.PointOfSale
             set { _IsEditUpdateButtonEnabled = value; RaisePropertyChanged(() => IsEditUpdateButtonEnabled); }
         }
 
-
         #endregion
-
         #region VATNo
-        private bool _isMandatoryFields;
 
         /// <summary>
         /// Writing this property also rewrites DocumentOptionToolTip, so the tooltip always follows
@@ -511,7 +456,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _drawer;
         public string Drawer
         {
             get { return _drawer; }
@@ -522,7 +466,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _date;
 
         public string Date
         {
@@ -531,49 +474,38 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
 
-        private string _vatNo;
-
         public string VATNo
         {
             get { return _vatNo; }
             set { _vatNo = value; RaisePropertyChanged(() => VATNo); }
         }
 
-        private bool _vatNoEnabled;
 
         public bool VATNoEnabled
         {
             get { return _vatNoEnabled; }
             set { _vatNoEnabled = value; RaisePropertyChanged(() => VATNoEnabled); }
         }
-        #endregion
 
+        #endregion
         #region DocNumber
-        private string _docNumber;
 
         public string DocNumber
         {
             get { return _docNumber; }
             set { _docNumber = value; RaisePropertyChanged(() => DocNumber); }
         }
+
         #endregion
-
         #region OptionalFields
-
-        /// <summary>
-        /// Replacing the list raises a notification. Adding to or removing from the existing list
-        /// does not, because IList raises no change events.
-        /// </summary>
-        private IList<string> _selectedFieldDataList;
 
         public IList<string> SelectedFieldDataList
         {
             get { return this._selectedFieldDataList; }
             set { _selectedFieldDataList = value; RaisePropertyChanged(() => SelectedFieldDataList); }
         }
-        #region OptionalFieldsVisibilities..
 
-        private bool _optionalField0Visible;
+        #region OptionalFieldsVisibilities..
 
         public bool OptionalField0Visible
         {
@@ -581,7 +513,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField0Visible = value; RaisePropertyChanged(() => OptionalField0Visible); }
         }
 
-        private bool _optionalField1Visible;
 
         public bool OptionalField1Visible
         {
@@ -589,7 +520,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField1Visible = value; RaisePropertyChanged(() => OptionalField1Visible); }
         }
 
-        private bool _optionalField2Visible;
 
         public bool OptionalField2Visible
         {
@@ -597,7 +527,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField2Visible = value; RaisePropertyChanged(() => OptionalField2Visible); }
         }
 
-        private bool _optionalField3Visible;
 
         public bool OptionalField3Visible
         {
@@ -605,7 +534,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField3Visible = value; RaisePropertyChanged(() => OptionalField3Visible); }
         }
 
-        private bool _optionalField4Visible;
 
         public bool OptionalField4Visible
         {
@@ -613,7 +541,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField4Visible = value; RaisePropertyChanged(() => OptionalField4Visible); }
         }
 
-        private bool _optionalField5Visible;
 
         public bool OptionalField5Visible
         {
@@ -621,7 +548,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField5Visible = value; RaisePropertyChanged(() => OptionalField5Visible); }
         }
 
-        private bool _optionalField6Visible;
 
         public bool OptionalField6Visible
         {
@@ -629,7 +555,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField6Visible = value; RaisePropertyChanged(() => OptionalField6Visible); }
         }
 
-        private bool _optionalField7Visible;
 
         public bool OptionalField7Visible
         {
@@ -637,7 +562,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField7Visible = value; RaisePropertyChanged(() => OptionalField7Visible); }
         }
 
-        private bool _optionalField8Visible;
 
         public bool OptionalField8Visible
         {
@@ -645,7 +569,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField8Visible = value; RaisePropertyChanged(() => OptionalField8Visible); }
         }
 
-        private bool _optionalField9Visible;
 
         public bool OptionalField9Visible
         {
@@ -653,7 +576,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField9Visible = value; RaisePropertyChanged(() => OptionalField9Visible); }
         }
 
-        private bool _optionalField10Visible;
 
         public bool OptionalField10Visible
         {
@@ -661,7 +583,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField10Visible = value; RaisePropertyChanged(() => OptionalField10Visible); }
         }
 
-        private bool _optionalField11Visible;
 
         public bool OptionalField11Visible
         {
@@ -669,7 +590,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField11Visible = value; RaisePropertyChanged(() => OptionalField11Visible); }
         }
 
-        private bool _optionalField12Visible;
 
         public bool OptionalField12Visible
         {
@@ -677,7 +597,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField12Visible = value; RaisePropertyChanged(() => OptionalField12Visible); }
         }
 
-        private bool _optionalField13Visible;
 
         public bool OptionalField13Visible
         {
@@ -685,16 +604,8 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField13Visible = value; RaisePropertyChanged(() => OptionalField13Visible); }
         }
 
-
         #endregion OptionalFieldsVisibilities..
-
         #region OptionalFieldsTexts...
-
-        /// <summary>
-        /// This is the only label text among the optional fields. The other fields hold values
-        /// only.
-        /// </summary>
-        private string _optionalField0Text;
 
         public string OptionalField0Text
         {
@@ -702,7 +613,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField0Text = value; RaisePropertyChanged(() => OptionalField0Text); }
         }
 
-        private string _optionalField0;
 
         public string OptionalField0
         {
@@ -710,7 +620,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField0 = value; RaisePropertyChanged(() => OptionalField0); }
         }
 
-        private string _optionalField1;
 
         public string OptionalField1
         {
@@ -718,7 +627,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField1 = value; RaisePropertyChanged(() => OptionalField1); }
         }
 
-        private string _optionalField2;
 
         public string OptionalField2
         {
@@ -726,7 +634,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField2 = value; RaisePropertyChanged(() => OptionalField2); }
         }
 
-        private string _optionalField3;
 
         public string OptionalField3
         {
@@ -735,15 +642,12 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
 
-        private string _optionalField4;
-
         public string OptionalField4
         {
             get { return _optionalField4; }
             set { _optionalField4 = value; RaisePropertyChanged(() => OptionalField4); }
         }
 
-        private string _optionalField5;
 
         public string OptionalField5
         {
@@ -751,7 +655,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField5 = value; RaisePropertyChanged(() => OptionalField5); }
         }
 
-        private string _optionalField6;
 
         public string OptionalField6
         {
@@ -759,7 +662,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField6 = value; RaisePropertyChanged(() => OptionalField6); }
         }
 
-        private string _optionalField7;
 
         public string OptionalField7
         {
@@ -767,7 +669,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField7 = value; RaisePropertyChanged(() => OptionalField7); }
         }
 
-        private string _optionalField8;
 
         public string OptionalField8
         {
@@ -775,7 +676,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField8 = value; RaisePropertyChanged(() => OptionalField8); }
         }
 
-        private string _optionalField9;
 
         public string OptionalField9
         {
@@ -783,7 +683,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField9 = value; RaisePropertyChanged(() => OptionalField9); }
         }
 
-        private string _optionalField10;
 
         public string OptionalField10
         {
@@ -792,19 +691,12 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
 
-        private string _optionalField11;
-
         public string OptionalField11
         {
             get { return _optionalField11; }
             set { _optionalField11 = value; RaisePropertyChanged(() => OptionalField11); }
         }
 
-        /// <summary>
-        /// Fields 12 and 13 are DateTime rather than string. They are value types, so an unset
-        /// field holds DateTime.MinValue, not null.
-        /// </summary>
-        private DateTime _optionalField12;
 
         public DateTime OptionalField12
         {
@@ -812,10 +704,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField12 = value; RaisePropertyChanged(() => OptionalField12); }
         }
 
-        /// <summary>
-        /// A DateTime field like 12, so its default is DateTime.MinValue.
-        /// </summary>
-        private DateTime _optionalField13;
 
         public DateTime OptionalField13
         {
@@ -823,32 +711,25 @@ namespace Palladium.ViewModels.PointOfSale
             set { _optionalField13 = value; RaisePropertyChanged(() => OptionalField13); }
         }
 
-        /// <summary>
-        /// A text field numbered 14 exists, but the visibility flags shown stop at 13.
-        /// </summary>
-        private string _optionalField14;
 
         public string OptionalField14
         {
             get { return _optionalField14; }
             set { _optionalField14 = value; RaisePropertyChanged(() => OptionalField14); }
         }
+
         #endregion OptionalFieldsTexts...
         #endregion
-
-
         #region POSReference
-        private string _posReference;
 
         public string POSReference
         {
             get { return this._posReference; }
             set { this._posReference = value; RaisePropertyChanged(() => POSReference); }
         }
-        #endregion
 
+        #endregion
         #region Return
-        private bool _isReturnVisible;
         public bool IsReturnVisible
         {
             get { return this._isReturnVisible; }
@@ -858,10 +739,9 @@ namespace Palladium.ViewModels.PointOfSale
                 RaisePropertyChanged(() => IsReturnVisible);
             }
         }
-        #endregion
 
+        #endregion
         #region CashOnTender
-        private bool _isCashOnTender;
         public bool IsCashOnTender
         {
             get { return this._isCashOnTender; }
@@ -871,10 +751,9 @@ namespace Palladium.ViewModels.PointOfSale
                 RaisePropertyChanged(() => IsCashOnTender);
             }
         }
+
         #endregion
         #region CalculateBalance
-
-        private decimal _subTotal;
 
         public decimal SubTotal
         {
@@ -886,11 +765,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// This cash-tender figure is separate from SubTotal. Nothing here keeps the two in step,
-        /// so callers must set each one.
-        /// </summary>
-        private decimal _subTotalForCashOnTender;
 
         public decimal SubTotalForCashOnTender
         {
@@ -902,11 +776,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The numeric value and its Text counterpart are independent properties. Writing one does
-        /// not format or update the other.
-        /// </summary>
-        private decimal _grandTotalForCashOnTender;
 
         public decimal GrandTotalForCashOnTender
         {
@@ -918,7 +787,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _grandTotalForCashOnTenderText;
 
         public string GrandTotalForCashOnTenderText
         {
@@ -930,7 +798,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private decimal _grandTotalDCForCashOnTender;
 
         public decimal GrandTotalDCForCashOnTender
         {
@@ -942,10 +809,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Like the other cash-tender figures, the decimal and its Text form are set separately.
-        /// </summary>
-        private decimal _savingOnCashOnTender;
 
         public decimal SavingOnCashOnTender
         {
@@ -957,7 +820,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _savingOnCashOnTenderText;
 
         public string SavingOnCashOnTenderText
         {
@@ -969,11 +831,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The payable amount and PayableForCashOnTenderText are not linked here, so both must be
-        /// written by the caller.
-        /// </summary>
-        private decimal _payableForCashOnTender;
 
         public decimal PayableForCashOnTender
         {
@@ -985,7 +842,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _payableForCashOnTenderText;
 
         public string PayableForCashOnTenderText
         {
@@ -997,14 +853,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-
-
-
-        /// <summary>
-        /// The setter also drives TransactionName, so writing the total is not a plain field
-        /// assignment.
-        /// </summary>
-        private decimal _grandTotal;
 
         public decimal GrandTotal
         {
@@ -1034,7 +882,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private decimal _vatTotal;
 
         public decimal VATTotal
         {
@@ -1047,12 +894,6 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
 
-        /// <summary>
-        /// This is written independently of GrandTotal, and changing it does not affect
-        /// TransactionName.
-        /// </summary>
-        private decimal _grandTotalDC;
-
         public decimal GrandTotalDC
         {
             get { return _grandTotalDC; }
@@ -1063,7 +904,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _totalHeaderText;
 
         public string TotalHeaderText
         {
@@ -1075,7 +915,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _totalTextLabel;
         /// <summary>
         /// Writing either the label or the text recalculates through ChangeTotal. Setting both in
         /// sequence runs ChangeTotal twice, and the first run sees the other property's old value.
@@ -1091,7 +930,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _totalText;
 
         /// <summary>
         /// Writing this calls ChangeTotal after the change notification, so bound views refresh
@@ -1108,10 +946,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The backing field name differs from the property. Bindings use SubTotalText.
-        /// </summary>
-        private string _subtotalTaxt;
 
         public string SubTotalText
         {
@@ -1123,11 +957,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-
-        /// <summary>
-        /// Change display properties are plain state. Nothing here computes them from the totals.
-        /// </summary>
-        private string _changeText;
         public string ChangeText
         {
             get { return _changeText; }
@@ -1138,7 +967,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _changeHeaderText;
         public string ChangeHeaderText
         {
             get { return _changeHeaderText; }
@@ -1149,7 +977,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isChangeVisible;
         public bool IsChangeVisible
         {
             get { return _isChangeVisible; }

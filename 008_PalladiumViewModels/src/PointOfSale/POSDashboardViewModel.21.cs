@@ -18,14 +18,10 @@ namespace Palladium.ViewModels.PointOfSale
     using Palladium.DataAccess.Repository;
     using Palladium.DataAccess.Repository.PointOfSale;
     using Palladium.CustomControls;
-    using Palladium.Reports.Report;
     using System.Windows.Forms;
     using System.Collections.Concurrent;
-    using Palladium.ViewModels.PointOfSale.Animation;
     using DevExpress.Xpf.Grid;
-    using PalladiumSVRes;
     using Palladium.BusinessService;
-    using Palladium.Model.Business.POS;
     using Palladium.Common.Enums;
 
     #endregion

@@ -3,25 +3,16 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
 using Palladium.BusinessService;
-using Palladium.BusinessService.Interface;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Events;
 using Palladium.Common.Helpers;
-using Palladium.Common.Helpers.POS;
-using Palladium.Common.POS;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.Entities.Customer;
 using Palladium.Entities.Inventory;
 using Palladium.Entities.PointOfSale;
 using Palladium.Model;
-using Palladium.ViewModels.Command.PointOfSale;
-using Palladium.ViewModels.CustomEvent;
-using Palladium.ViewModels.Event;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.HelperClasses.PointOfSale;
 using Palladium.ViewModels.ViewModels.PointOfSale;
 using NorreLio.Palladium.Common.Tax;
 using System;
@@ -33,12 +24,10 @@ using System.Windows;
 using System.Windows.Forms;
 using DataObject = System.Windows.DataObject;
 using MessageBox = System.Windows.MessageBox;
-using OrientationMode = Palladium.Common.Helpers.POS.OrientationMode;
 using Palladium.DataAccess.Repository;
 using OpenPop.Mime;
 using OpenPop.Pop3;
 using System.Data;
-using Palladium.ViewModels.Event.PointOfSale;
 
 #endregion
 

@@ -18,8 +18,7 @@ namespace Palladium.ViewModels.PointOfSale
     public partial class POSDashboardViewModel : BaseViewModel
     {
         public delegate void DlgtCloseForm(bool isOk);
-        public delegate void DlgtLoadMenuScreen();
-        public delegate void DlgtLoadShortcutMenuScreen();
+
         public delegate void DlgtOpenTransactionMode();
 
         public delegate bool DlgtOpenSplitPaymentForm(SplitPaymentsViewModel splitPaymentsViewModel);
@@ -36,7 +35,7 @@ namespace Palladium.ViewModels.PointOfSale
         public delegate void DlgtTransactionOpenInvoiceCommand();
         public delegate void DlgtTransactionOpenLaybyCommand();
         public delegate void DlgtTransactionOpenConvertLaybyCommand();
-        public delegate void DlgtOpenAdjustingDocumentCommand(SalesDocPickerTypeToFind documentType);
+
 
         public delegate void DlgtOpenSalesPersonForm();
         public delegate void DlgtOpenPriceCheckForm(string customerName, string locName);
@@ -45,11 +44,11 @@ namespace Palladium.ViewModels.PointOfSale
         public delegate bool DlgtOpenInvPickerNew(string autoSearch, int row, string defaultInvLocationDesc, string priceList);
         public delegate void DlgtCategoryFilter(string autoSearch, int row, string defaultInvLocationDesc, string priceList);
         public delegate bool DlgtOpenSerialNumbers(SerialNumbersPickersViewModel serialNumberViewModel);
-        public delegate bool DlgtOpenPOSSalesQtyForm();
+
         public delegate bool DlgtOpenGridEditForm();
         public delegate bool DlgtOpenAuthorization(AuthorizationViewModel authorizationViewModel);
         public delegate string DlgtOpenPOSReturnSelectionMessageBox();
-        public delegate void DlgtOpenChangeShipTo();
+
         public delegate void DlgtFocussedAutoSearchTextbox();
         public delegate void DlgtFocusedGridCell(int row, string fieldName);
         public delegate void DlgtDeleteGridCellForm();
@@ -57,19 +56,19 @@ namespace Palladium.ViewModels.PointOfSale
 
         public delegate bool DlgtEventOpenoptionalFields();
         public delegate bool DlgtOpenMandatoryFieldsForm(List<MandatoryFieldsDetail> mandatoryFieldsDetailList);
-        public delegate bool DlgtOpenPOSOpenDrawerForm();
+
         public delegate bool DlgtEventOpenPayoutsForm(string posDrawerSessionId, string keepOfflineConnectionString);
         public delegate void DlgtOpenPOSLockStationForm();
         public delegate void DlgtOpenPOSLockStationCloseForm();
-        public delegate void DlgtEventChangeUsersLockStation();
+
         public delegate void DlgtEventSetUserData(string userName);
         public delegate bool DlgtOpenAccountPaymentForm(string pOSAcctReceipt, string pOSDrawerSessionID);
         public delegate bool DlgtOpenDiscountForm(DiscountViewModel discountViewModel);
-        public delegate bool DlgtOpenCashOnTenderItems();
+
         public delegate void DlgtOpenPromotionalItems();
         public delegate void DlgtOpenImageViewer(CommonImageViewerViewModel commonImageViewerViewModel);
         public delegate void DlgtOpenActiveReportView(ActiveReportViewerViewModel activeReportViewerViewModel);
-        public delegate void DlgtOpenActiveReportViewer();
+
 
         public delegate bool DlgtOpenPOSSalesPrintForm(string printType);
         public delegate void DlgtOpenPOSOnScreenKeyboardLaunchForm();

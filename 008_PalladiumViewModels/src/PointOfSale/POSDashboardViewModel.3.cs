@@ -9,24 +9,12 @@ using GalaSoft.MvvmLight.Command;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Viewer.Win;
 using Microsoft.Practices.ServiceLocation;
-using Palladium.BusinessService.Company;
-using Palladium.BusinessService.Lists;
-using Palladium.BusinessService.PointOfSale;
 using Palladium.Common.Shared;
-using Palladium.Common.Shared.Enum;
-using Palladium.Common.Util;
-using Palladium.CustomControls.ReportViewer;
 using Palladium.Entities;
-using PallComLibSt;
 using DevExpress.Mvvm;
-using Palladium.BusinessService.FullService;
-using Palladium.Entities.CRM;
 using Microsoft.Win32;
-using Palladium.View.Orders.ClassesForOrder;
 using System.Windows.Controls.Primitives;
 using System.Windows.Controls;
-using Palladium.BusinessService.EmailMessaging;
-using Palladium.ViewModels.PointOfSale.IPointOfSaleViewModel;
 using DevExpress.Data.Filtering;
 using Palladium.Entities.PointOfSale;
 using DevExpress.Xpf.Spreadsheet;
@@ -63,7 +51,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private DateTime _documentDate;
         public DateTime DocumentDate
         {
             get { return _documentDate; }
@@ -78,10 +65,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Credit Info Text.
-        /// </summary>
-        private string _creditInfoText;
         public string CreditInfoText
         {
             get { return _creditInfoText; }
@@ -92,10 +75,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// selected index of SalesPerson.
-        /// </summary>
-        private int _salesPersonSelectedIndex;
         /// <summary>
         /// An index into the salesperson list. It is not checked against the bounds of
         /// SalesPersons.
@@ -110,11 +89,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Plain List, so adding or removing names after assignment raises no notice. Only
-        /// assigning a new list does.
-        /// </summary>
-        private List<string> _salesPersons;
         public List<string> SalesPersons
         {
             get { return _salesPersons; }
@@ -125,10 +99,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// List of CN Reason.
-        /// </summary>
-        private List<string> _listCNReason;
         public List<string> ListCNReason
         {
             get { return _listCNReason; }
@@ -139,10 +109,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Store Sales Person ID.
-        /// </summary>
-        private string _salesPerson;
         public string SalesPerson
         {
             get { return _salesPerson; }
@@ -153,10 +119,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Store Customer Id.
-        /// </summary>
-        private string _customer;
         public string Customer
         {
             get { return _customer; }
@@ -167,10 +129,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check if checkbox of AutoSMSInv is checked or not.
-        /// </summary>
-        private bool _isAutoSMSInv;
         public bool IsAutoSMSInv
         {
             get { return _isAutoSMSInv; }
@@ -181,10 +139,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// To enable/disable Discount.
-        /// </summary>
-        private bool _isDiscountEnabled;
         public bool IsDiscountEnabled
         {
             get { return _isDiscountEnabled; }
@@ -195,10 +149,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check remove item enable/disable.
-        /// </summary>
-        private bool _isRemoveItemEnabled;
         public bool IsRemoveItemEnabled
         {
             get { return _isRemoveItemEnabled; }
@@ -209,10 +159,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check if retrurns is enabled or not.
-        /// </summary>
-        private bool _isReturnsEnabled;
         public bool IsReturnsEnabled
         {
             get { return _isReturnsEnabled; }
@@ -223,10 +169,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// check if void is enabled or not.
-        /// </summary>
-        private bool _isVoidEnabled;
         public bool IsVoidEnabled
         {
             get { return _isVoidEnabled; }
@@ -237,11 +179,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// An array of collections, one per custom field. Replacing an element of the array raises
-        /// no notice, and only assigning a whole new array does.
-        /// </summary>
-        private ObservableCollection<string>[] _fieldDataList;
         public ObservableCollection<string>[] FieldDataList
         {
             get { return _fieldDataList; }
@@ -252,11 +189,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Assigning a new collection raises a notice for PaymentList only, not for OrderTotal,
-        /// which sums this collection.
-        /// </summary>
-        private ObservableCollection<TenderTypesEntity> _paymentList;
         public ObservableCollection<TenderTypesEntity> PaymentList
         {
             get { return _paymentList; }
@@ -267,10 +199,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Store Entered SO number. SO will convert to Invoice
-        /// </summary>
-        private string _existingSoNumber;
         public string ExistingSoNumber
         {
             get { return _existingSoNumber; }
@@ -281,10 +209,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check if SO/Sales Order is converted to invoice or not.
-        /// </summary>
-        private bool _isSoToInvoice;
         public bool IsSoToInvoice
         {
             get { return _isSoToInvoice; }
@@ -298,10 +222,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Store Entered Quote number. Quote will convert to Invoice
-        /// </summary>
-        private string _existingQuoteNumber;
         public string ExistingQuoteNumber
         {
             get { return _existingQuoteNumber; }
@@ -312,10 +232,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check if Quote is converted to invoice or not.
-        /// </summary>
-        private bool _isQuoteToInvoice;
         public bool IsQuoteToInvoice
         {
             get { return _isQuoteToInvoice; }
@@ -329,10 +245,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check if converting from SO to Invoice or Editing Credit Note or Editing Pro Forma.
-        /// </summary>
-        private bool _isAdjusting;
         public bool IsAdjusting
         {
             get { return _isAdjusting; }
@@ -358,10 +270,6 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
         /// <summary>
-        /// This List is to determine open forms.
-        /// </summary>
-        private List<int> _openNewScreenList;
-        /// <summary>
         /// The setter raises no change notice, so replacing this list is not seen by bindings.
         /// </summary>
         public List<int> OpenNewScreenList
@@ -370,10 +278,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _openNewScreenList = value; }
         }
 
-        /// <summary>
-        /// Choosen date of Requested Date.
-        /// </summary>
-        private DateTime _requestedDate;
         public DateTime RequestedDate
         {
             get { return _requestedDate; }
@@ -384,10 +288,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// int Customer Number, Entered Customer Number.
-        /// </summary>
-        private string _custNumber;
         public string CustNumber
         {
             get { return _custNumber; }
@@ -398,10 +298,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Customer Information Name, Phone and Email Address.
-        /// </summary>
-        private string _custInfo;
         public string CustInfo
         {
             get { return _custInfo; }
@@ -412,10 +308,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Shipping Address Line 1, 2, 3, Town, County and Post Code.
-        /// </summary>
-        private string _shipDescription;
         public string ShipDescription
         {
             get { return _shipDescription; }
@@ -426,10 +318,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// VAT amount.
-        /// </summary>
-        private decimal _vAT;
         public decimal VAT
         {
             get { return _vAT; }
@@ -440,10 +328,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Notes "Text"
-        /// </summary>
-        private string _notes;
         public string Notes
         {
             get { return _notes; }
@@ -454,10 +338,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Additional Information
-        /// </summary>
-        private string _additionalInfo;
         public string AdditionalInfo
         {
             get { return _additionalInfo; }
@@ -468,13 +348,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the discount percentage.
-        /// </summary>
-        /// <value>
-        /// The discount percentage.
-        /// </value>
-        private decimal _discountPerc;
         public decimal DiscountPerc
         {
             get { return _discountPerc; }
@@ -485,13 +358,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the discount.
-        /// </summary>
-        /// <value>
-        /// The discount.
-        /// </value>
-        private decimal _discount;
         public decimal Discount
         {
             get { return _discount; }
@@ -502,13 +368,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the discount VAT.
-        /// </summary>
-        /// <value>
-        /// The discount VAT.
-        /// </value>
-        private decimal _discountVAT;
         public decimal DiscountVAT
         {
             get { return _discountVAT; }
@@ -519,13 +378,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        ///  Gets or sets the weight CL.
-        /// </summary>
-        /// <value>
-        /// The weight CL.
-        /// </value>
-        private decimal _weightCL;
         public decimal WeightCL
         {
             get { return _weightCL; }
@@ -536,13 +388,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the volumetric CL.
-        /// </summary>
-        /// <value>
-        /// The volumetric CL.
-        /// </value>
-        private decimal _volumetricCL;
         public decimal VolumetricCL
         {
             get { return _volumetricCL; }
@@ -553,13 +398,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the delivery cost.
-        /// </summary>
-        /// <value>
-        /// The delivery cost.
-        /// </value>
-        private decimal _deliveryCost;
         public decimal DeliveryCost
         {
             get { return _deliveryCost; }
@@ -570,7 +408,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isAdjustEnable;
         public bool IsAdjustEnable
         {
             get { return _isAdjustEnable; }
@@ -584,10 +421,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check If Custom Fields are Enabled,
-        /// </summary>
-        private bool _isFieldEnabled;
         public bool IsFieldEnabled
         {
             get { return _isFieldEnabled; }
@@ -598,10 +431,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check If Custom Field Date are Enabled,
-        /// </summary>
-        private bool _isFieldDateEnabled;
         public bool IsFieldDateEnabled
         {
             get { return _isFieldDateEnabled; }
@@ -612,10 +441,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Check if Document Date is Enable
-        /// </summary>
-        private bool _isDocDateEnable;
         public bool IsDocDateEnable
         {
             get { return _isDocDateEnable; }
@@ -626,13 +451,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the edit action.
-        /// </summary>
-        /// <value>
-        /// The edit action.
-        /// </value>
-        private string _editAction;
         public string EditAction
         {
             get { return _editAction; }
@@ -640,13 +458,6 @@ namespace Palladium.ViewModels.PointOfSale
             set { _editAction = value; }
         }
 
-        /// <summary>
-        /// Gets or sets the qty.
-        /// </summary>
-        /// <value>
-        /// The qty.
-        /// </value>
-        private decimal _editQty;
         public decimal EditQty
         {
             get { return _editQty; }
@@ -657,13 +468,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the discount.
-        /// </summary>
-        /// <value>
-        /// The discount.
-        /// </value>
-        private decimal _editDiscount;
         public decimal EditDiscount
         {
             get { return _editDiscount; }
@@ -674,13 +478,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the price.
-        /// </summary>
-        /// <value>
-        /// The price.
-        /// </value>
-        private decimal _editPrice;
         public decimal EditPrice
         {
             get { return _editPrice; }
@@ -695,13 +492,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the edit extended description.
-        /// </summary>
-        /// <value>
-        /// The edit extended description.
-        /// </value>
-        private string _editExtendedDescription;
         public string EditExtendedDescription
         {
             get { return _editExtendedDescription; }
@@ -712,13 +502,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is allow edit part number gridcol.
-        /// </summary>
-        /// <value>
-        /// The is allow edit part number gridcol.
-        /// </value>
-        private bool _isAllowEditingPartNumber;
         public bool IsAllowEditingPartNumber
         {
             get { return _isAllowEditingPartNumber; }
@@ -729,13 +512,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is allow edit location gridcol.
-        /// </summary>
-        /// <value>
-        /// The is allow edit location gridcol.
-        /// </value>
-        private bool _isAllowEditingLocation;
         public bool IsAllowEditingLocation
         {
             get { return _isAllowEditingLocation; }
@@ -746,13 +522,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is allow edit qty gridcol.
-        /// </summary>
-        /// <value>
-        /// The is allow edit qty gridcol.
-        /// </value>
-        private bool _isAllowEditingQty;
         public bool IsAllowEditingQty
         {
             get { return _isAllowEditingQty; }
@@ -763,13 +532,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is allow edit Serial Or Lot gridcol.
-        /// </summary>
-        /// <value>
-        /// The is allow edit Serial Or Lot gridcol.
-        /// </value>
-        private bool _isAllowEditingSerialOrLot;
         public bool IsAllowEditingSerialOrLot
         {
             get { return _isAllowEditingSerialOrLot; }
@@ -780,13 +542,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is allow edit gridcol.
-        /// </summary>
-        /// <value>
-        /// The is allow edit gridcol.
-        /// </value>
-        private bool _isAllowEditingGridCol;
         public bool IsAllowEditingGridCol
         {
             get { return _isAllowEditingGridCol; }
@@ -797,13 +552,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is notes read only.
-        /// </summary>
-        /// <value>
-        /// The is notes read only.
-        /// </value>
-        private bool _isNotesReadOnly;
         public bool IsNotesReadOnly
         {
             get { return _isNotesReadOnly; }
@@ -814,13 +562,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is record enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is record enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isRecordEnable;
         public bool IsRecordEnable
         {
             get { return _isRecordEnable; }
@@ -834,13 +575,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is record menu enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is record menu enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isMenuRecordEnabled;
         public bool IsMenuRecordEnabled
         {
             get { return _isMenuRecordEnabled; }
@@ -851,13 +585,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is project enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is project enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isProjectEnabled;
         public bool IsProjectEnabled
         {
             get { return _isProjectEnabled; }
@@ -868,13 +595,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is receiving project is enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is receiving project is enabled.; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isReceivingProjectsEnabled;
         public bool IsReceivingProjectsEnabled
         {
             get { return _isReceivingProjectsEnabled; }
@@ -885,7 +605,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _attachFileLabel;
         /// <summary>
         /// Gets or sets the attach file label.
         /// </summary>
@@ -902,7 +621,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _attachFileGlyph;
         /// <summary>
         /// Gets or sets the attach file glyph.
         /// </summary>
@@ -919,7 +637,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private int _fileCount;
         /// <summary>
         /// Gets or sets the file count.
         /// </summary>
@@ -945,13 +662,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is reference read only.
-        /// </summary>
-        /// <value>
-        /// The is reference read only.
-        /// </value>
-        private bool _isReferenceReadOnly;
         public bool IsReferenceReadOnly
         {
             get { return _isReferenceReadOnly; }
@@ -962,13 +672,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is reference visible.
-        /// </summary>
-        /// <value>
-        /// The is reference visible.
-        /// </value>
-        private bool _isReferenceVisible;
         public bool IsReferenceVisible
         {
             get { return _isReferenceVisible; }
@@ -979,13 +682,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the is add info read only.
-        /// </summary>
-        /// <value>
-        /// The is add info read only.
-        /// </value>
-        private bool _isAddInfoReadOnly;
         public bool IsAddInfoReadOnly
         {
             get { return _isAddInfoReadOnly; }
@@ -996,13 +692,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is chk print enable.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is chk print enable; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isChkPrintEnable;
         public bool IsChkPrintEnable
         {
             get { return _isChkPrintEnable; }
@@ -1013,13 +702,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is nav previous customer enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is nav previous customer enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isNavPreviousCustomerEnabled;
         public bool IsNavPreviousCustomerEnabled
         {
             get { return _isNavPreviousCustomerEnabled; }
@@ -1030,13 +712,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is nav next customer enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is nav next customer enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isNavNextCustomerEnabled;
         public bool IsNavNextCustomerEnabled
         {
             get { return _isNavNextCustomerEnabled; }
@@ -1047,14 +722,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is file removed enable.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is file removed enable; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isFileRemovedEnable;
         public bool IsFileRemovedEnable
         {
             get { return _isFileRemovedEnable; }
@@ -1065,13 +732,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is remove enable.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is remove enable; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isRemoveEnable;
         public bool IsRemoveEnable
         {
             get { return _isRemoveEnable; }
@@ -1082,13 +742,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is delivery method visible.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is delivery method visible; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isDeliveryMethodVisible;
         public bool IsDeliveryMethodVisible
         {
             get { return _isDeliveryMethodVisible; }
@@ -1099,13 +752,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the delivery method list.
-        /// </summary>
-        /// <value>
-        /// The delivery method list.
-        /// </value>
-        private ObservableCollection<string> _deliveryMethodList;
         public ObservableCollection<string> DeliveryMethodList
         {
             get { return _deliveryMethodList; }
@@ -1116,13 +762,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the selected delivery method.
-        /// </summary>
-        /// <value>
-        /// The selected delivery method.
-        /// </value>
-        private string _selectedDeliveryMethod;
         public string SelectedDeliveryMethod
         {
             get { return _selectedDeliveryMethod; }
@@ -1133,13 +772,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is CHK print checked.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is CHK print checked; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isChkPrintChecked;
         public bool IsChkPrintChecked
         {
             get { return _isChkPrintChecked; }
@@ -1150,13 +782,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the minimum doc date.
-        /// </summary>
-        /// <value>
-        /// The minimum doc date.
-        /// </value>
-        private DateTime _minDocDate;
         /// <summary>
         /// Lower bound for the document date. Like MaxDocDate, it defaults to DateTime.MinValue
         /// until set, and this class does not check that it stays at or below MaxDocDate.
@@ -1171,13 +796,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the maximum doc date.
-        /// </summary>
-        /// <value>
-        /// The maximum doc date.
-        /// </value>
-        private DateTime _maxDocDate;
         public DateTime MaxDocDate
         {
             get { return _maxDocDate; }
@@ -1188,7 +806,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _columnPriceAllowEditing;
         /// <summary>
         /// Gets or sets a value indicating whether [column price allow editing].
         /// </summary>
@@ -1206,11 +823,6 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
         /// <summary>
-        /// Separate from DocumentDate. This setter always notifies, while DocumentDate skips
-        /// unchanged values.
-        /// </summary>
-        private DateTime _docDate;
-        /// <summary>
         /// Gets or sets the doc date.
         /// </summary>
         /// <value>
@@ -1226,7 +838,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private bool _isConvertEnable;
         /// <summary>
         /// Gets or sets a value indicating whether this instance is convert enable.
         /// </summary>
@@ -1243,7 +854,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        private string _selectedTerms;
         /// <summary>
         /// Gets or sets the selected terms.
         /// </summary>
@@ -1266,13 +876,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is split payment enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is split payment enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isSplitPaymentEnabled;
         public bool IsSplitPaymentEnabled
         {
             get { return _isSplitPaymentEnabled; }
@@ -1283,13 +886,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the selected payment.
-        /// </summary>
-        /// <value>
-        /// The selected payment.
-        /// </value>
-        private string _selectedPayment;
         public string SelectedPayment
         {
             get { return _selectedPayment; }
@@ -1313,13 +909,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the account number for credit payment method.
-        /// </summary>
-        /// <value>
-        /// The account number for credit payment method.
-        /// </value>
-        private string _accountNumber;
         public string AccountNumber
         {
             get { return _accountNumber; }
@@ -1330,10 +919,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Get whether credit payment method pay will warning
-        /// </summary>
-        private bool _isPayWarningVisible;
         public bool IsPayWarningVisible
         {
             get { return _isPayWarningVisible; }
@@ -1344,13 +929,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the account description for credit payment method.
-        /// </summary>
-        /// <value>
-        /// The account description for credit payment method.
-        /// </value>
-        private string _accountDescription;
         public string AccountDescription
         {
             get { return _accountDescription; }
@@ -1361,13 +939,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the account number visible.
-        /// </summary>
-        /// <value>
-        /// The account number visible.
-        /// </value>
-        private bool _isAccNumberVisible;
         public bool IsAccNumberVisible
         {
             get { return _isAccNumberVisible; }
@@ -1378,13 +949,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the account description visible.
-        /// </summary>
-        /// <value>
-        /// The account description visible.
-        /// </value>
-        private bool _isAccDescVisible;
         public bool IsAccDescVisible
         {
             get { return _isAccDescVisible; }
@@ -1395,13 +959,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets the term single.
-        /// </summary>
-        /// <value>
-        /// The term single.
-        /// </value>
-        private TermEntity _termSingleEntity;
         public TermEntity TermSingleEntity
         {
             get { return _termSingleEntity; }
@@ -1412,10 +969,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The required date.
-        /// </summary>
-        private string _requiredDate;
         /// <summary>
         /// The required date is kept as a string here, alongside the DateTime in
         /// RequiredDatePicker. Nothing in this class keeps the two in step.
@@ -1431,10 +984,6 @@ namespace Palladium.ViewModels.PointOfSale
         }
 
         /// <summary>
-        /// The required date.
-        /// </summary>
-        private DateTime _requiredDatePicker;
-        /// <summary>
         /// DateTime value for the date picker. It defaults to DateTime.MinValue until it is
         /// assigned.
         /// </summary>
@@ -1448,10 +997,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The required date tool tip.
-        /// </summary>
-        private string _requiredDateToolTip;
         public string RequiredDateToolTip
         {
             get { return _requiredDateToolTip; }
@@ -1462,10 +1007,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The terms list.
-        /// </summary>
-        private ObservableCollection<string> _termsList;
         /// <summary>
         /// Replacing the collection notifies, and changes inside it are reported by the
         /// ObservableCollection itself.
@@ -1480,10 +1021,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The all item code list.
-        /// </summary>
-        private List<string> _allItemCodeList;
         public List<string> AllItemCodeList
         {
             get { return _allItemCodeList; }
@@ -1494,10 +1031,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// The item code list.
-        /// </summary>
-        private List<string> _itemCodeList;
         public List<string> ItemCodeList
         {
             get { return _itemCodeList; }
@@ -1508,13 +1041,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is payment enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is payment enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isPaymentEnabled;
         public bool IsPaymentEnabled
         {
             get { return _isPaymentEnabled; }
@@ -1525,13 +1051,6 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        /// <summary>
-        /// Gets or sets a value indicating whether this instance is discount perc enabled.
-        /// </summary>
-        /// <value>
-        ///   <c>true</c> if this instance is discount perc enabled; otherwise, <c>false</c>.
-        /// </value>
-        private bool _isDiscountPercEnabled;
         public bool IsDiscountPercEnabled
         {
             get { return _isDiscountPercEnabled; }

@@ -442,25 +442,15 @@ namespace Palladium.ViewModels.PointOfSale
         public RelayCommand CashguardSettingsCommand { get; set; }
 
         #endregion RelayCommand
-
         #region Delegate
-        // Delegate for - DlgtCloseForm
-        public delegate void DlgtCloseForm();
         /// <summary>
         /// Each event below is null until the view subscribes, so raise it with a null check.
         /// Otherwise a call made before the form is wired up throws.
         /// </summary>
         public event DlgtCloseForm EventCloseForm;
 
-        /// <summary>
-        /// Separate from EventCustomerPickerNewForm further down. A handler on one is not called
-        /// when the other is raised.
-        /// </summary>
-        public delegate void DlgtOpenfrmCustomerPickerNewForm();
         public event DlgtOpenfrmCustomerPickerNewForm EventOpenfrmCustomerPickerNewForm;
 
-        // Delegate for - DlgtOpenTransactionMode
-        public delegate void DlgtOpenTransactionMode();
         /// <summary>
         /// Shares its delegate type with EventOpenPromotionalItemsForm, but they are distinct
         /// events with their own subscribers.
@@ -475,45 +465,29 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public event DlgtOpenPOSSalesQtyForm EventOpenPOSSalesQtyForm;
 
-        //Delegate for DlgtOpenPriceCheckForm
-        public delegate void DlgtOpenPriceCheckForm(EnumPriceCheckType priceCheckType);
         public event DlgtOpenPriceCheckForm EventOpenPriceCheckForm;
 
-        //Delegate for DlgtOpenPOSSalesPrintForm
-        public delegate void DlgtOpenPOSSalesPrintForm();
         public event DlgtOpenPOSSalesPrintForm EventOpenPOSSalesPrint;
 
-        //Delegate for DlgtOpenGridEditForm
-        public delegate void DlgtOpenGridEditForm();
         public event DlgtOpenGridEditForm EventOpenGridEditForm;
 
-        //Delegate for DlgtOpenMandatoryFieldsForm
-        public delegate void DlgtOpenMandatoryFieldsForm();
         public event DlgtOpenMandatoryFieldsForm EventOpenMandatoryFieldsForm;
-        //Delegate for DlgtOpenSplitPaymentForm
-        public delegate void DlgtOpenSplitPaymentForm();
+
         public event DlgtOpenSplitPaymentForm EventOpenSplitPaymentForm;
 
-        public delegate void DlgtOpenSplitPaymentFormLayBy();
         public event DlgtOpenSplitPaymentFormLayBy EventOpenSplitPaymentFormLayBy;
 
-        //Delegate for DlgtOpenAuthorization
-        public delegate void DlgtOpenAuthorization(int screenId);
         /// <summary>
         /// The screen id tells the authorization dialog which screen is being unlocked.
         /// </summary>
         public event DlgtOpenAuthorization EventOpenAuthorization;
 
-        //Delegate for DlgtFocusedGridCell
-        public delegate void DlgtFocusedGridCell(string fieldName);
         /// <summary>
         /// The field name selects the grid column to focus, for example one of the names in
         /// FieldNameList.
         /// </summary>
         public event DlgtFocusedGridCell EventFocussedGridCell;
 
-        //Delegate for DlgtFocussedAutoSearchTextbox
-        public delegate void DlgtFocussedAutoSearchTextbox();
         public event DlgtFocussedAutoSearchTextbox EventFocussedAutoSearchTextbox;
 
         //Delegate for DlgtLoadMenuScreen
@@ -523,87 +497,50 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public event DlgtLoadMenuScreen EventLoadMenuScreen;
 
-        // Delegate for - DlgtOpenInvPickerNew
-        public delegate void DlgtOpenInvPickerNew();
         public event DlgtOpenInvPickerNew EventOpenInvPickerNew;
 
-        public delegate void DlgtOpenSalesPersonForm();
         public event DlgtOpenSalesPersonForm EventOpenSalesPersonForm;
 
-        // OrderTransaction
-        public delegate void DlgtTransactionOpenOrderCommand();
         public event DlgtTransactionOpenOrderCommand EventTransactionOpenOrderCommand;
 
-        //LaybyTransaction
-        public delegate void DlgtTransactionOpenLaybyCommand();
         public event DlgtTransactionOpenLaybyCommand EventTransactionOpenLaybyCommand;
 
-        //QuoteTransaction
-        public delegate void DlgtTransactionOpenQuoteCommand();
         public event DlgtTransactionOpenQuoteCommand EventTransactionOpenQuoteCommand;
 
-        //ConvertOrderTransaction
-        public delegate void DlgtTransactionOpenConvertOrderCommand();
         public event DlgtTransactionOpenConvertOrderCommand EventTransactionOpenConvertOrderCommand;
 
-        //ConvertLaybyTransaction
-        public delegate void DlgtTransactionOpenConvertLaybyCommand();
         public event DlgtTransactionOpenConvertLaybyCommand EventTransactionOpenConvertLaybyCommand;
 
-        //ConvertQuoteTransaction
-        public delegate void DlgtTransactionOpenConvertQuoteCommand();
         public event DlgtTransactionOpenConvertQuoteCommand EventTransactionOpenConvertQuoteCommand;
 
         //OpenAdjustingDocumentTransaction
         public delegate void DlgtOpenAdjustingDocumentCommand(SalesDocPickerTypeToFind salesDocPickerTypeToFind);
         public event DlgtOpenAdjustingDocumentCommand EventOpenAdjustingDocumentCommand;
 
-        //OpenPickerTickets
-        public delegate void DlgtOpenPickTicketsForm();
         public event DlgtOpenPickTicketsForm EventOpenPickTicketsForm;
 
-        //InvoiceTransaction
-        public delegate void DlgtTransactionOpenInvoiceCommand();
         public event DlgtTransactionOpenInvoiceCommand EventTransactionOpenInvoiceCommand;
 
-        //OpenSalesDocumnetPicker
-        public delegate void DlgtOpenSalesDocPickerForm();
         public event DlgtOpenSalesDocPickerForm EventOpenSalesDocPickerForm;
 
-        //OpenSalesDocumnetPicker
-        public delegate void DlgtOpenSalesDocPickerFormForReprintInvoice();
         public event DlgtOpenSalesDocPickerFormForReprintInvoice EventOpenSalesDocPickerFormForReprintInvoice;
 
-        //Delegate for DlgtOpenDiscountForm
-        public delegate void DlgtOpenDiscountForm();
         public event DlgtOpenDiscountForm EventOpenDiscountForm;
 
-        // Open POSLockStationForm
-        public delegate void DlgtOpenPOSLockStationForm();
         public event DlgtOpenPOSLockStationForm EventOpenPOSLockStationForm;
 
-        // Open POSLockStationCloseForm
-        public delegate void DlgtOpenPOSLockStationCloseForm();
         public event DlgtOpenPOSLockStationCloseForm EventOpenPOSLockStationCloseForm;
 
-        //Open POSCashOrAccountForm
-        public delegate void DlgtOpenPOSCashOrAccountForm();
         public event DlgtOpenPOSCashOrAccountForm EventOpenPOSCashOrAccountForm;
 
-        // Open delegate for customer picker new
-        public delegate void DlgtOpenCustomerPickerNewForm();
         /// <summary>
         /// Distinct from EventOpenfrmCustomerPickerNewForm above. Raise the one that the view
         /// subscribes to.
         /// </summary>
         public event DlgtOpenCustomerPickerNewForm EventCustomerPickerNewForm;
 
-        //Open AccountPaymentForm
-        public delegate void DlgtOpenAccountPaymentForm();
         public event DlgtOpenAccountPaymentForm EventOpenAccountPaymentFormForm;
 
-        // Open ReceiptsNewForm
-        public delegate void DlgtOpenReceiptsNewForm();
         public event DlgtOpenReceiptsNewForm EventReceiptsNewForm;
 
         // Open POSOpenDrawerForm
@@ -617,31 +554,18 @@ namespace Palladium.ViewModels.PointOfSale
         public delegate void DlgtOpenActiveReportViewer(string appPath);
         public event DlgtOpenActiveReportViewer EventOpenActiveReportViewer;
 
-        // Open Active Report 
-        public delegate void DlgtOpenActiveReportView(ActiveReports.Standard.ActiveReport rpt);
         public event DlgtOpenActiveReportView EventOpenActiveReportView;
 
-        // Open OpenPOSOnScreenKeyboardLaunchForm
-        public delegate void DlgtOpenPOSOnScreenKeyboardLaunchForm();
         public event DlgtOpenPOSOnScreenKeyboardLaunchForm EventOpenPOSOnScreenKeyboardLaunchForm;
 
-        public delegate void DlgtDeleteGridCellForm();
         public event DlgtDeleteGridCellForm EventDeleteGridCell;
 
-        //Delegate for DlgtOpenBuyoutCostForm
-        public delegate void DlgtOpenBuyoutCostForm();
         public event DlgtOpenBuyoutCostForm EventOpenBuyoutCostForm;
 
-        //Delegate for DlgtOpenPayoutsForm
-        public delegate void DlgtEventOpenPayoutsForm();
         public event DlgtEventOpenPayoutsForm EventOpenPayoutsForm;
 
-        //Delegate for DlgtOpenPOSOfflinePeriodForm
-        public delegate void DlgtEventOpenPOSOfflinePeriodForm();
         public event DlgtEventOpenPOSOfflinePeriodForm EventOpenPOSOfflinePeriodForm;
 
-        //Delegate for DlgtOpenBOMForm
-        public delegate void DlgtEventOpenBOMForm();
         public event DlgtEventOpenBOMForm EventOpenPOSBOMForm;
 
         // Open OpenCashOnTenderItems
@@ -652,29 +576,21 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public event DlgtOpenCashOnTenderItems EventOpenCashOnTenderItems;
 
-        //Delegate for CategoryFilter
-        public delegate void DlgtCategoryFilter(MenuScreenEntity menuScreenId);
         /// <summary>
         /// Receives the full MenuScreenEntity, as EventLoadMenuScreen does, but goes to the
         /// category filter handler.
         /// </summary>
         public event DlgtCategoryFilter EventCategoryFilter;
 
-        // Open ReturnSelection
-        public delegate void DlgtOpenPOSReturnSelectionMessageBox();
         public event DlgtOpenPOSReturnSelectionMessageBox EventOpenPOSReturnSelectionMessageBox;
 
-        //Open FrmPrintOptionForm
-        public delegate void DlgtOpenPrintOptionForms();
         public event DlgtOpenPrintOptionForms EventOpenPrintOptionForms;
 
-        public delegate void DlgtOpenSerialNumbers(int materialId);
         /// <summary>
         /// The material id selects the item whose serial numbers are shown.
         /// </summary>
         public event DlgtOpenSerialNumbers EventOpenSerialNumbers;
-        //Delegate for DlgtEventSetUserData
-        public delegate void DlgtEventSetUserData();
+
         public event DlgtEventSetUserData EventSetUserData;
 
         //Delegate for DlgtChangeUser
@@ -685,23 +601,16 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public event DlgtEventChangeUsersLockStation EventChangeUsersLockStation;
 
-        // OpenAddLPO
-        public delegate void DlgtEventOpenPOSAddLPO();
         public event DlgtEventOpenPOSAddLPO EventOpenPOSAddLPO;
-        
-        //OpenAddCustomerTPIN
-        public delegate void DlgtEventOpenCustomerTPIN();
+
         public event DlgtEventOpenCustomerTPIN EventOpenCustomerTPIN;
 
-        // Delegate for DlgtOpenoptionalFields
-        public delegate void DlgtEventOpenoptionalFields();        
         public event DlgtEventOpenoptionalFields EventOpenoptionalFields;
 
         // Delegate for DlgtLoadShortcutMenuScreen
         public delegate void DlgtLoadShortcutMenuScreen(MenuScreenEntity menuScreenId);
         public event DlgtLoadShortcutMenuScreen EventLoadShortcutMenuScreen;
 
-        public delegate void DlgtOpenImageViewer(string path);
         /// <summary>
         /// The path names the image file for the viewer to open.
         /// </summary>
@@ -713,7 +622,6 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public event DlgtOpenChangeShipTo EventOpenChangeShipTo;
 
-        public delegate void DlgtOpenCashguardSettings();
         public event DlgtOpenCashguardSettings EventOpenCashguardSettings;
         #endregion Delegate
     }

@@ -20,7 +20,7 @@ using System.Net.NetworkInformation;
 using System.Data;
 using System.IO.Ports;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Classes;
+using Palladium.Common.Classes;
 using Palladium.Entities.CommonEntity;
 
 

@@ -1,16 +1,13 @@
-using CPLTaxInterface;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Helpers.CommonClasses;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities;
 using Palladium.Entities.PointOfSale;
-using Palladium.Interface;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
 using System;

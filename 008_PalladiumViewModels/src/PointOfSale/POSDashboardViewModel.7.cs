@@ -15,26 +15,18 @@ using Palladium.Common;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.CustomControls;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.PurchaseOrder;
-using Palladium.ViewModels.Receivable;
 using Palladium.ViewModels.ViewModels.PointOfSale;
 using Palladium.Reports;
-using CSReportsData;
-using Palladium.DataAccess.Repository.Receivables;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Enums;
 using Palladium.Entities.PointOfSale;
 using static Palladium.Common.Enums.EnumCommunecation;
 using Palladium.Common.Helpers;
-using Palladium.Common.Configuration;
 using Palladium.Common.Shared;
-using Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.EnforceDPOP;
-using Palladium.BusinessService.PluginService;
+using NorreLio.Palladium.Common.Settings;
 using Newtonsoft.Json;
 using OpenPop.Mime;
-using Palladium.Language;
 
 namespace Palladium.ViewModels.PointOfSale
 {

@@ -1,27 +1,17 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
-using Palladium.BusinessService.POS;
-using Palladium.BusinessService.ValidationService;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Registry;
 using Palladium.Common.Services;
-using Palladium.Common.Services.InventorySerialLot;
-using Palladium.Common.Services.TipService;
-using Palladium.Common.Services.WebService;
-using NorreLio.Palladium.Common.Services.Localization;
-using Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.mEnums;
-using NorreLio.Palladium.Common.Settings.mEntEnums;
+using NorreLio.Palladium.Common.Settings;
+using static NorreLio.Palladium.Common.Settings.mEnums;
+using static NorreLio.Palladium.Common.Settings.mEntEnums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.Marketing;
 using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities;
-using Palladium.ViewModels.Admin;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.HelperClasses.PointOfSale;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -31,8 +21,6 @@ using System.Threading.Tasks;
 using System.Transactions;
 using System.Resources;
 using System.Windows.Forms;
-using Palladium.Common.Resources;
-using Palladium.ViewModels.Marketing;
 
 namespace Palladium.ViewModels.PointOfSale
 {

@@ -9,10 +9,8 @@ using System.Windows.Forms;
 using DevExpress.Xpf.Grid;
 
 using Palladium.Common;
-using Palladium.Common.CommonData;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Properties;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
@@ -22,11 +20,9 @@ using Palladium.Entities.PointOfSale;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.PointOfSale;
 using Palladium.ViewModels.ViewModels.PointOfSale;
-using NorreLio.Palladium.Common.Database;
+using Palladium.Common.Database;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
-using PallComLibSt;
-using Palladium.Reports.PointOfSale;
 
 
 namespace Palladium.ViewModels.PointOfSale

@@ -19,13 +19,12 @@ using DevExpress.Spreadsheet;
 using GalaSoft.MvvmLight.CommandWpf;
 using Microsoft.Practices.ServiceLocation;
 using Newtonsoft.Json;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.mEntEnums;
-using NorreLio.Palladium.Common.Settings.mEnums;
+using static NorreLio.Palladium.Common.Settings.mEntEnums;
+using static NorreLio.Palladium.Common.Settings.mEnums;
 using NorreLio.Palladium.Common.Tax;
-using NorreLio.Palladium.Common.Utilities;
-using NorreLio.Palladium.Entities;
+using Palladium.Entities;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.CustomControls;
@@ -34,19 +33,11 @@ using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities;
 using Palladium.Entities.CommonEntity;
 using Palladium.Entities.PointOfSale;
-using Palladium.Entities.SP;
 using Palladium.Model;
 using Palladium.Reports;
-using Palladium.ViewModels.AR;
-using Palladium.ViewModels.AR.Customers;
-using Palladium.ViewModels.DA;
-using Palladium.ViewModels.GlobalizationResDictionary;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
 using Palladium.ViewModels.Inventory;
-using Palladium.ViewModels.PO;
-using Palladium.ViewModels.SO;
-using Palladium.ViewModels.SysAdmin.POS;
 using Palladium.ViewModels.ViewModels.PointOfSale;
 using Microsoft.CSharp.RuntimeBinder;
 
@@ -275,10 +266,8 @@ namespace Palladium.ViewModels.PointOfSale
         
         #region 26.13.2 - Embedded Barcode  changes - START
         private string _embeddedFlag;
+
         #endregion
-
-
-        private string _autoSearch;
         private string _selectedItemcode;
         private string _customerPricelist;
         private string _custVATID;

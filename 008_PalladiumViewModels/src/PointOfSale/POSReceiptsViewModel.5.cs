@@ -8,16 +8,7 @@ using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
 using Palladium.CustomControls;
-using Palladium.DataAccess.Contracts.Security;
-using Palladium.DataAccess.Contracts.Inventory;
-using Palladium.DataAccess.Contracts.Accounting;
-using Palladium.Reports.Contracts.Common.Security;
-using Palladium.DataAccess.Contracts.CommonAccess;
-using Palladium.DataAccess.Contracts.AccountsPayable;
-using Palladium.DataAccess.Contracts.AccountsReceivable;
-using Palladium.DataAccess.Contracts.CashBook;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.Report.Contracts;
 
 using System;
 using System.Linq;
@@ -26,7 +17,7 @@ using System.ComponentModel;
 using System.Windows.Controls;
 using System.Collections.ObjectModel;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.mEnums;
+using static NorreLio.Palladium.Common.Settings.mEnums;
 
 using Palladium.ViewModels.HelperClasses;
 using System.Windows;

@@ -4,7 +4,6 @@ using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.DataAccess.Repository;
-using Palladium.DataAccess.Repository.AccountsPayable;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Reports;

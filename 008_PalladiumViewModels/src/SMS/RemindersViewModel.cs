@@ -1,7 +1,6 @@
 using System;
 using System.Windows;
 using GalaSoft.MvvmLight.Command;
-using Palladium.Common.Helper;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;

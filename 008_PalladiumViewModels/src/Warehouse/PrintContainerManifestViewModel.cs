@@ -22,7 +22,6 @@ using Newtonsoft.Json;
 using System.Linq;
 using System.Threading.Tasks;
 using Palladium.ViewModels.ReportViewer;
-using PallComLibSt;
 using GrapeCity.ActiveReports.Export.Excel;
 using GrapeCity.ActiveReports.Export.Pdf;
 using System.IO;

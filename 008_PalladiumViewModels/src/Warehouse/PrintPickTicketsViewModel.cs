@@ -21,7 +21,6 @@ using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Expressions.ExpressionObjectModel;
 using DialogResult = System.Windows.Forms.DialogResult;
 using MessageBox = System.Windows.Forms.MessageBox;
-using Common.Enums;
 using Palladium.Common.Enums;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Warehouse;

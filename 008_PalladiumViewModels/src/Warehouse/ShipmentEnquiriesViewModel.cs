@@ -16,12 +16,10 @@ namespace Palladium.ViewModels.Warehouse
     using GalaSoft.MvvmLight.Command;
     using GalaSoft.MvvmLight.Ioc;
 
-    using OTS.Palladium.Common.Util;
 
-    using NorreLio.Palladium.Common;
+    using Palladium.Common;
 
     using Palladium.Common.Helpers;
-    using Palladium.Common.Properties;
     using Palladium.Common.Shared;
 
     /// <summary>

@@ -3,9 +3,8 @@ namespace Palladium.ViewModels.Warehouse
     using CustomControls;
     using HelperClasses;
 
-    using OTS.Palladium.Common.Util;
 
-    using NorreLio.Palladium.Common;
+    using Palladium.Common;
 
     using System;
     using System.Collections.Generic;
@@ -22,7 +21,6 @@ namespace Palladium.ViewModels.Warehouse
     using GalaSoft.MvvmLight.Command;
 
     using Palladium.Common.Helpers;
-    using Palladium.Common.Properties;
     using Palladium.Common.Shared;
 
     /// <summary>

@@ -1,21 +1,13 @@
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.CustomControls;
-using Palladium.CustomControls.DataGridHandler;
-using Palladium.CustomControls.DialogWindows;
-using Palladium.CustomControls.WPF;
 using Palladium.Entities;
-using Palladium.ViewModels.DialogWindows;
 using Palladium.ViewModels.HelperClasses;
-using PallComLibTx.Interfaces;
 using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Threading;
-using Palladium.BusinessService.BusinessLogics;
 using System.Windows;
-using Palladium.CustomControls.Observers;
-using Palladium.ViewModels.Logistics;
 
 namespace Palladium.ViewModels.Workshop
 {

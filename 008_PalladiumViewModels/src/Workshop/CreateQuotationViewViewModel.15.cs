@@ -9,10 +9,6 @@ using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
-using Palladium.Entities.BilledOut;
-using Palladium.Entities.StructInfo;
-using Palladium.ViewModels.Base.StructureInfo;
-using Palladium.ViewModels.BilledOut;
 using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.ViewModels.Workshop

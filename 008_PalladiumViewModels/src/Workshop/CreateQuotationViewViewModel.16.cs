@@ -2,19 +2,15 @@ using Newtonsoft.Json;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.Interfaces;
-using NorreLio.Palladium.Common.Settings.Model;
-using NorreLio.Palladium.Model;
+using Palladium.Model;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.AccountsReceivable;
-using NorreLio.Palladium.Model.Common;
-using NorreLio.Utilities.Common.Arguments;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -26,9 +22,6 @@ using System.Threading.Tasks;
 using System.Windows;
 using System.Xml.Serialization;
 using DevExpress.Xpf.Grid;
-using Palladium.BusinessService.Accounting;
-using Palladium.BusinessService.Services.AR;
-using Palladium.BusinessService.Workshop;
 
 namespace Palladium.ViewModels.Workshop
 {

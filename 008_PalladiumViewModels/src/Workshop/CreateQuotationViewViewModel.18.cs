@@ -12,29 +12,20 @@ using DevExpress.Xpf.Grid;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Common.SystemIdentity;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.StockControl;
-using Palladium.Entities.TaxCalculation;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.HelperViewModels;
 using NorreLio.Palladium.Common.Tax;
-using System.Linq.Dynamic;
 using DevExpress.Xpo.DB.Helpers;
 using System.Net.Mail;
-using Palladium.Common.Areas.AI;
 using System.Windows.Controls;
-using Palladium.Common.Shared.RecordLocking;
 using DevExpress.Xpf.Editors;
 using DevExpress.Xpf.LayoutControl;
-using Palladium.Common.Dialogs;
 using DevExpress.Xpf.Grid.Native;
 using DevExpress.XtraRichEdit.API.Native;
 using System.Collections.Concurrent;
-using Palladium.Common.Reports;
 
 namespace Palladium.ViewModels.Workshop
 {

@@ -20,171 +20,47 @@ namespace Palladium.ViewModels.Workshop
 {
     public partial class CreateQuotationViewViewModel : BaseViewModel
     {
+
         #region variables
-
         #region new variables
-        private string _selectedTechnician;
-        private bool _isDepartmentEnabled;
-        private bool _isTechnicianEnabled;
         #endregion
-
         #region  finance
-
-        System.Collections.ObjectModel.ObservableCollection<string> _termsList;
-        private string _selectedTerms;
-        private bool _isTermsEnabled;
-        private string _termsToolTip;
         /// <summary>
         /// This starts at 0, but the attach label and glyph stay unset until FileCount is assigned
         /// through its property.
         /// </summary>
         private int _fileCount = 0;
-        private string _attachFileLabel;
-        private string _attachFileGlyph;
-
-        private bool _isEnabledAdjustButton;
-        private bool _isEnabledAdjust;
-        private bool _isEnabledJobTemplate;
-        private bool _isEnabledSIPicker;
-
-        private decimal _discountPercent;
-        private decimal _subTotal;
-        private decimal _discount;
-        private decimal _vat;
-        private decimal _total;
-
-
-        private string _docNumber;
-        private string _documentType;
-        private decimal _totalMarginPercentage;
-        private decimal _discountVAT;
 
         #endregion
-
         #region menu strip
-
-        private bool _isBuyoutCostEnabled;
-        private bool _isItemImportEnabled;
-        private bool _isItemEnquiriesEnabled;
-        private bool _isViewImagesEnabled;
-        private bool _isMenuStrip1Enabled;
-        private bool _isToolStrip1Enabled;
-
         #endregion
-
         #region record
-
-        private bool _isRecordEnabled;
-        private string _inventoryTypeTotal;
-        private string _labourTypeTotal;
-        private string _buyoutTypeTotal;
-        private string _recoveryTypeTotal;
-        private bool _isEnabledRecordButton;
-
         #endregion
-
         #region notes
-
-        private string _reference;
-        private string _additionalInfo;
-        private string _notes;
-        private string _warehouseInfo;
-
         #endregion
-
         #region dated tab
-
-        private SummaryOfWorshopEntityNew _summaryOfWorshop;
-        private DateTime _minDocumentDate;
-        private DateTime _maxDocumentDate;
-        private DateTime _minRequiredDate;
-        private DateTime _maxRequiredDate;
-
         #endregion
-
         #region revision numbers
-
-
-        private string _selectedRevisionNumber;
-        private List<string> _revisionNumbers;
-
         #endregion
-
         #region weight volumetric
-
-        private bool _isWeightBtnEnabled;
-        private bool _isWeightEnabled;
-        private bool _isDeliverMethodEnabled;
-        private bool _isDeliveryCostReadOnly;
-        private bool _isVolumetricEnabled;
         /// <summary>
         /// This starts at 0 until Module is assigned.
         /// </summary>
         private int _module = 0;
-        private decimal _weight;
-        private decimal _volumetric;
+
         #endregion
-
         #region delivery method
-
-        private string _selectedDeliveryMethod;
-        System.Collections.ObjectModel.ObservableCollection<string> _deliveryMethodList;
-        private bool _isDeliveryMethodVisible;
-        private decimal _deliveryCost;
         private bool _isDeliveryMethodSelectionChanged;
 
         #endregion
-
         #region exchange
-
-
-        private bool _isExchangeVisible;
-        private decimal _exchangeValue;
-        private bool _isExchangeEnabled;
-        private bool _isExchangeBtnEnabled;
-        private bool _isExchangeSpinEditEnabled;
-
         #endregion
-
         #region template grid
-
-        private System.Collections.ObjectModel.ObservableCollection<InvPriceEntity> _priceEntities;
-
         #endregion
-
         #region items grid
-
-
-        private bool _isAllowEditingPartNumber;
-        private bool _isAllowEditingLocation;
-        /// <summary>
-        /// This is paired with IsQuantityButtonShow, which is set separately. Changing one does not
-        /// change the other.
-        /// </summary>
-        private bool _isAllowEditingQty; // also see IsQuantityButtonShow
-        private bool _isQuantityButtonShow;
-        private bool _isAllowEditingMarginPercentage;
-        private bool _isMarginGridColShow;
-        private bool _isMarginTotalVisible;
-        private bool _isVisibleGridColTaxCode;
-        private bool _isVisibleGridColTax;
-        private bool _isAllowEditingAmount;
-        private decimal _matrixSubTotal;
         #endregion
         #region convert grid
-
-        private string _docNumberLabel;
-        private bool _isConvertEnabled;
-        private bool _isPreviewEnabled;
-
-        private bool _isConvertVisible;
-        private bool _isEnabledIssueWork;
-        private bool _isVisibleIssueWorkBtn;
-        private bool _isVisibleJobQtyCol;
-        private bool _isVisibleInvoicedQtyCol;
-
         #endregion
-        private ProcessDocEntity _selectedProcessDocEntity;
 
         #endregion
 

@@ -12,7 +12,6 @@ using Palladium.ViewModels.HelperClasses;
 using Palladium.CustomControls;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.Common.Extensions;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;

@@ -49,7 +49,6 @@ namespace Palladium.ViewModels.Workshop
 
         public delegate void DlgtOpenActiveReportView(ActiveReportViewerViewModel activeReportViewerViewModel);
 
-        public delegate void DlgtOpenActiveReportViewer();
 
         public delegate void DlgtOpenAvailableCreditCommand(CreditInfoViewModel creditInfoViewMode);
 

@@ -3,19 +3,8 @@ using GalaSoft.MvvmLight.Command;
 using Microsoft.VisualBasic;
 using Newtonsoft.Json;
 using Palladium.BusinessService.BusinessServices;
-using Palladium.BusinessService.BusinessServices.CustomerFramework;
-using Palladium.BusinessService.BusinessServices.Framework;
-using Palladium.BusinessService.BusinessServices.InventoryFramework;
-using Palladium.BusinessService.BusinessServices.SalesFramework;
-using Palladium.BusinessService.BusinessServices.WorkshopFramework;
 using Palladium.Common.Shared;
-using Palladium.CustomControls.BaseClass;
-using Palladium.CustomControls.PaymentPlanV4;
 using Palladium.Entities;
-using Palladium.Entities.Helpers;
-using Palladium.Entities.WorkStation;
-using Palladium.ViewModels.Sales;
-using Palladium.ViewModels.ViewModelLocator;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -495,110 +484,103 @@ namespace Palladium.ViewModels.Workshop
         /// subscriber throws, so callers need a null check or a null-conditional invoke.
         /// </summary>
         public event DlgtOpenWorkshopPicker EventOpenWorkshopDocPicker;
-        public delegate void DlgtOpenWorkshopPicker();
+
 
         public event DlgtOpenWorkshopPickerQuotation EventOpenWorkshopDocPickerQuotation;
-        public delegate void DlgtOpenWorkshopPickerQuotation();
+
 
         public event DlgtOpenInventoryPickerForm EventOpenInventoryPickerForm;
-        public delegate void DlgtOpenInventoryPickerForm();
+
 
         public event DlgtGetIndexOfCell EventGetIndexOfCell;
-        public delegate void DlgtGetIndexOfCell();
+
 
         public event DlgtOpenTaxCodePicker EventOpenTaxCodePicker;
-        /// <summary>
-        /// rowId identifies the grid row whose tax code is being picked.
-        /// additionalOperationVariables is optional and defaults to null.
-        /// </summary>
-        public delegate void DlgtOpenTaxCodePicker(Int32 rowId, AdditionalOperationVariables additionalOperationVariables = null);
+
 
         public event DlgtOpenCustomerPickerForm EventOpenCustomerPickerForm;
-        public delegate void DlgtOpenCustomerPickerForm();
+
 
         public event DlgtFocusedGridCell EventFocussedGridCell;
-        /// <summary>
-        /// The view moves focus to the grid column at this index.
-        /// </summary>
-        public delegate void DlgtFocusedGridCell(int ColumnIndex);
+
 
         public event DlgtOpenExtendedDescription EventOpenExtendedDescription;
-        public delegate void DlgtOpenExtendedDescription();
+
 
         public event DlgtOpenInventoryLocationPicker EventOpenInventoryLocationPicker;
-        public delegate void DlgtOpenInventoryLocationPicker();
+
 
         public event DlgtOpenAccountBalance EventOpenAccountBalance;
-        public delegate void DlgtOpenAccountBalance();
+
 
         public event DlgtOpenOrdersCommand EventOpenOrders;
-        public delegate void DlgtOpenOrdersCommand();
+
 
         public event DlgtOpenQuotesCommand EventOpenQuotes;
-        public delegate void DlgtOpenQuotesCommand();
+
 
         public event DlgtOpenAvailableCreditCommand EventOpenAvailableCredit;
-        public delegate void DlgtOpenAvailableCreditCommand();
+
 
         public event DlgtOpenFileBrowserForm EventOpenFileBrowserForm;
-        public delegate void DlgtOpenFileBrowserForm();
+
 
         public event DlgtOpenImagesForm EventOpenImagesForm;
-        public delegate void DlgtOpenImagesForm();
+
 
         public event DlgtOpenSalesItemImport EventOpenSalesItemImport;
-        public delegate void DlgtOpenSalesItemImport();
+
 
         public event DlgtOpenBuyoutCostForm EventOpenBuyoutCostForm;
-        public delegate void DlgtOpenBuyoutCostForm();
+
 
         public event DlgtOpenItemWeightForm EventOpenItemWeightForm;
-        public delegate void DlgtOpenItemWeightForm();
+
 
         public event DlgtOpenDeliveryCostForm EventOpenDeliveryCostForm;
-        public delegate void DlgtOpenDeliveryCostForm();
+
 
         public event DlgtOpenTaxLinePicker EventOpenTaxLinePicker;
-        public delegate void DlgtOpenTaxLinePicker();
+
 
         public event DlgtOpenSalesPrice EventOpenSalesPrice;
-        public delegate void DlgtOpenSalesPrice();
+
 
         public event DlgtOpenSalesDimensionsForm EventOpenSalesDimensionsForm;
-        public delegate void DlgtOpenSalesDimensionsForm();
+
 
         public event DlgtOpenSalesOrderReasonCodeForm EventOpenSalesOrderReasonCodeForm;
-        public delegate void DlgtOpenSalesOrderReasonCodeForm();
+
 
         public event DlgtOpenInventoryIssueForm EventOpenInventoryIssueForm;
-        public delegate void DlgtOpenInventoryIssueForm();
+
 
         public event DlgtOpenInventoryIssueFormOnIssueWork EventOpenInventoryIssueFormOnIssueWork;
-        public delegate void DlgtOpenInventoryIssueFormOnIssueWork();
+
 
         public event DlgtOpenSplitPaymentForm EventOpenSplitPaymentForm;
-        public delegate void DlgtOpenSplitPaymentForm();
+
 
         public event DlgtOpenAccountPickerForm EventOpenAccountPickerForm;
-        public delegate void DlgtOpenAccountPickerForm();
+
 
         public event DlgtOpenPriceCheck EventOpenPriceCheck;
-        public delegate void DlgtOpenPriceCheck();
+
 
         public event DlgtOpenPaymentPlanForm EventOpenPaymentPlanForm;
-        public delegate void DlgtOpenPaymentPlanForm();
+
 
         public event DlgtOpenSerialNumbers EventOpenSerialNumbers;
-        public delegate void DlgtOpenSerialNumbers();
+
 
         public event DlgtHideSalesGridRow EventHideSalesGridRow;
-        public delegate void DlgtHideSalesGridRow();
+
 
         public event DlgtOpenInvJournalCodes EventOpenInvJournalCodes;
-        public delegate void DlgtOpenInvJournalCodes();
+
 
         public event DlgtOpenUserEnteredForm EventOpenUserEnteredForm;
-        public delegate void DlgtOpenUserEnteredForm();
+
 
         public event DlgtOpenActiveReportViewer EventOpenActiveReportViewer;
         /// <summary>
@@ -607,31 +589,25 @@ namespace Palladium.ViewModels.Workshop
         public delegate void DlgtOpenActiveReportViewer(List<string> lst = null);
 
         public event DlgtOpenWorkshopDocDefChgForm EventOpenWorkshopDocDefChgForm;
-        public delegate void DlgtOpenWorkshopDocDefChgForm();
+
 
         public event DlgtGetJobInstructionDataFromRichEditControl EventGetJobInstructionDataFromRichEditControl;
-        public delegate void DlgtGetJobInstructionDataFromRichEditControl();
+
 
         public event DlgtGridLastRowFocus EventGridLastrowFocus;
-        public delegate void DlgtGridLastRowFocus();
+
 
         public event DlgtOpenInvLocBinPickForm EventOpenInvLocBinPickForm;
-        public delegate void DlgtOpenInvLocBinPickForm();
+
 
         public event DlgtOpenActiveReportView EventOpenActiveReportView;
-        /// <summary>
-        /// The report table is optional and defaults to null.
-        /// </summary>
-        public delegate void DlgtOpenActiveReportView(DataTable dtReport = null);
+
 
         public event DlgtCloseForm EventCloseForm;
-        public delegate void DlgtCloseForm();
+
 
         public event DlgtEventOpenDocumentViewer EventOpenDocumentViewer;
-        /// <summary>
-        /// The table to show is always passed, since this delegate has no default.
-        /// </summary>
-        public delegate void DlgtEventOpenDocumentViewer(DataTable dtTable);
+
 
         #endregion
         #region Command

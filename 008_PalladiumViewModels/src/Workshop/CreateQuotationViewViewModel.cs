@@ -15,34 +15,24 @@ using GalaSoft.MvvmLight.Messaging;
 using GrapeCity.ActiveReports.Document;
 
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.DataAccess.Repository.Common;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.Help;
 using Palladium.ViewModels.AccountsReceivable;
-using Palladium.ViewModels.Common.CommonUploads;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.Reports;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.DataAccess.Repository;
 using DevExpress.Xpf.Grid.TreeList.Internal;
 using Palladium.ViewModels.ReportViewer;
 using PalladiumReports = Palladium.Reports;
 using DevExpress.Export;
-using NorreLio.PallComLibTx;
 using Palladium.Entities.AccountsReceivable;
 using DevExpress.Mvvm.Native;
 using Newtonsoft.Json;
 using DevExpress.Xpf.PivotGrid.QueryMode;
-using Palladium.CustomControls.View.HelperClasses;
-using Palladium.Entities.Common;
 using DevExpress.XtraRichEdit.Commands;
-using Palladium.Entities.AccountsReceivable.ContractBilling;
 using System.Transactions;
-using NorreLio.PallComLibDB;
-using Palladium.CustomControls.ViewModel.Inventory;
 using clCust = Palladium.DataAccess.Repository.AccountsReceivable.CustomersDB;
 
 namespace Palladium.ViewModels.Workshop
@@ -751,7 +741,6 @@ namespace Palladium.ViewModels.Workshop
 
         private ObservableCollection<JobTemplateEntity> _jobTemplateMasterEntity;
 
-        private int _fileCount;
 
         private string _attachFileLabel;
 
@@ -792,7 +781,7 @@ namespace Palladium.ViewModels.Workshop
         private DateTime _minRequiredDate;
 
         private WSTransactionType _workshopTransactionType;
-        private int _module;
+
         private ObservableCollection<string> _deliveryMethodList;
 
         private decimal _deliveryCost;

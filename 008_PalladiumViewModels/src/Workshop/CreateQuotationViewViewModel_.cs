@@ -9,7 +9,6 @@ using System.Linq;
 using System;
 using Palladium.Common.Enums;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.ViewModels.Sales.Common;
 using Palladium.Common;
 using Palladium.Common.Helpers;
 using Palladium.CustomControls;

@@ -3,7 +3,6 @@ using DevExpress.Xpf.Core;
 using GalaSoft.MvvmLight.Command;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.Common.Enums;
-using Palladium.Common.Printing;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

@@ -8,7 +8,6 @@ using System.Linq;
 using Palladium.Common.Shared;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities.Workshop;
-using PresentationControls;
 
 namespace Palladium.ViewModels.Workshop
 {

@@ -19,7 +19,6 @@ using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.ReportViewer;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.CustomControls.Workshop;
 using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;

@@ -41,7 +41,6 @@ namespace DevExpress.DashboardWin
     public delegate void DashboardExportFormShowingEventHandler(object sender, DashboardExportFormShowingEventArgs e);
 
     public class BeforeExportDocumentEventArgs : EventArgs { }
-    public delegate void BeforeExportDocumentEventHandler(object sender, BeforeExportDocumentEventArgs e);
 
     public class DashboardSavingEventArgs : EventArgs
     {
@@ -90,7 +89,6 @@ namespace DevExpress.DashboardWin
         public event DashboardItemControlUpdatedEventHandler DashboardItemControlUpdated;
         public event DashboardExportFormShowingEventHandler ExportFormShowing;
         public event DashboardPopupMenuShowingEventHandler PopupMenuShowing;
-        public event BeforeExportDocumentEventHandler BeforeExportDocument;
 
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }

@@ -8,9 +8,7 @@ namespace DevExpress.Data.Linq { internal static class NamespaceAnchor { } }
 namespace DevExpress.Data.Linq.Helpers { internal static class NamespaceAnchor { } }
 namespace DevExpress.Data.Mask { internal static class NamespaceAnchor { } }
 namespace DevExpress.DataAccess { internal static class NamespaceAnchor { } }
-namespace DevExpress.DataAccess.ConnectionParameters { internal static class NamespaceAnchor { } }
 namespace DevExpress.DataAccess.Excel { internal static class NamespaceAnchor { } }
-namespace DevExpress.DataAccess.Sql { internal static class NamespaceAnchor { } }
 namespace DevExpress.DataProcessing { internal static class NamespaceAnchor { } }
 namespace DevExpress.DataProcessing.InMemoryDataProcessor { internal static class NamespaceAnchor { } }
 namespace DevExpress.Diagram.Core { internal static class NamespaceAnchor { } }

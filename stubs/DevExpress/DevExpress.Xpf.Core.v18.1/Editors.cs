@@ -180,8 +180,11 @@ namespace DevExpress.Xpf.Editors
         public DataTemplate PopupContentTemplate { get; set; }
         public void ShowPopup() => IsPopupOpen = true;
         public void ClosePopup() => IsPopupOpen = false;
+        public void ClosePopup(PopupCloseMode closeMode) => IsPopupOpen = false;
+
+        /// <summary>Called when an item of the popup is clicked; closes the popup.</summary>
+        protected virtual void ClosePopupOnClick() => ClosePopup();
         public event RoutedEventHandler PopupOpened;
-        public event RoutedEventHandler PopupClosed;
     }
 
     public class ComboBoxEditItem : ContentControl { }
@@ -295,7 +298,6 @@ namespace DevExpress.Xpf.Editors
         public bool AllowNullInput { get; set; } = true;
         public bool ShowClearButton { get; set; }
         public bool ShowOutOfRangeErrors { get; set; }
-        public System.Collections.Generic.List<DateTime> DisableDates { get; set; } = new System.Collections.Generic.List<DateTime>();
         public bool SnapToDateByMask { get; set; }
         public SnapToDateMode SnapToDateMode { get; set; }
         public event RoutedEventHandler InitDate;

@@ -432,6 +432,7 @@ namespace DevExpress.Xpf.PivotGrid
         public bool MergeColumnFieldValues { get; set; }
         public void ShowUnboundExpressionEditor(PivotGridField field) { }
         public void ShowPrintPreview(Window owner) { }
+        public void ShowPrintPreview(FrameworkElement owner, string documentName, string title) { }
         public void ExportToXlsx(string path) { }
         public void ExportToXlsx(string path, DevExpress.XtraPrinting.XlsxExportOptions options) { }
         public void ExportToPdf(string path) { }

@@ -176,7 +176,15 @@ namespace DevExpress.Xpf.Grid
 
     public class GridSummaryItem : SummaryItemBase { }
 
-    public class GridSummaryItemCollection : ObservableCollection<GridSummaryItem> { }
+    public class GridSummaryItemCollection : ObservableCollection<GridSummaryItem>
+    {
+        public GridSummaryItem Add(SummaryItemType summaryType, string fieldName)
+        {
+            var item = new GridSummaryItem { SummaryType = summaryType, FieldName = fieldName };
+            Add(item);
+            return item;
+        }
+    }
 
     /// <summary>Rows and cells of a data grid as the code-behind reads and writes them.</summary>
     public class DataControlBase : Control
@@ -361,16 +369,19 @@ namespace DevExpress.Xpf.Grid
         public event CurrentItemChangedEventHandler CurrentItemChanged;
         public event SelectedItemChangedEventHandler SelectedItemChanged;
         public event GridSelectionChangedEventHandler SelectionChanged;
-        public event CurrentColumnChangedEventHandler CurrentColumnChanged;
     }
 
+    [ContentProperty("Columns")]
     public class GridControl : DataControlBase
     {
         public bool ShowBorder { get; set; } = true;
         public ContextMenu GridContextMenu { get; set; }
 
-        public void GroupBy(string fieldName) { var c = Columns[fieldName]; if (c != null) c.GroupIndex = 0; }
-        public void GroupBy(GridColumn column) { if (column != null) column.GroupIndex = 0; }
+        public void GroupBy(string fieldName) => GroupBy(Columns[fieldName]);
+
+        /// <summary>Adds the column as the next grouping level; the stand-in does not use the flag.</summary>
+        public void GroupBy(string fieldName, bool flag) => GroupBy(Columns[fieldName]);
+        public void GroupBy(GridColumn column) { if (column != null && column.GroupIndex < 0) column.GroupIndex = Columns.Count(c => c.GroupIndex >= 0); }
         public void ClearGrouping() { foreach (var c in Columns) c.GroupIndex = -1; }
         public void ExpandAllGroups() { }
         public void CollapseAllGroups() { }

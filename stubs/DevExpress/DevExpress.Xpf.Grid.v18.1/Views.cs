@@ -66,6 +66,7 @@ namespace DevExpress.Xpf.Grid
         public object HeaderMenuItemVisibility { get; set; }
 
         public void CommitEditing() => ActiveEditor = null;
+        public void CommitEditing(bool forceCommit, bool cleanError) => ActiveEditor = null;
         public void CancelRowEdit() => ActiveEditor = null;
         public void CloseEditor() => ActiveEditor = null;
         public void ShowEditor() { }
@@ -94,7 +95,9 @@ namespace DevExpress.Xpf.Grid
         public void ShowColumnChooser() { }
         public void HideColumnChooser() => HiddenColumnChooser?.Invoke(this, new RoutedEventArgs());
         public void ExportToXls(string path) { }
+        public void ExportToXls(string path, DevExpress.XtraPrinting.XlsExportOptions options) { }
         public void ExportToXlsx(string path) { }
+        public void ExportToXlsx(string path, DevExpress.XtraPrinting.XlsxExportOptions options) { }
         public void ExportToCsv(string path) { }
         public void ExportToPdf(string path) { }
         public void Print() { }
@@ -172,8 +175,10 @@ namespace DevExpress.Xpf.Grid
 
     public class SelectionView : TableView { }
 
+    [ContentProperty("Style")]
     public class FormatConditionBase : DependencyObject
     {
+        public Style Style { get; set; }
         public string FieldName { get; set; }
         public string Expression { get; set; }
         public bool ApplyToRow { get; set; }
@@ -281,7 +286,6 @@ namespace DevExpress.Xpf.Grid
         public GridColumn OldColumn { get; set; }
         public GridColumn NewColumn { get; set; }
     }
-    public delegate void CurrentColumnChangedEventHandler(object sender, CurrentColumnChangedEventArgs e);
 
     public class ItemsSourceChangedEventArgs : RoutedEventArgs
     {
@@ -334,6 +338,10 @@ namespace DevExpress.Xpf.Grid
     public delegate void RowAllowEventHandler(object sender, RowAllowEventArgs e);
 
     public class GridColumnHeader : ContentControl { }
+    public class RowControl : Control { }
+    public class GridRowContent : ContentControl { }
+    public class GridCell : ContentControl { }
+    public class LightweightCellEditor : ContentControl { }
 
     public class GridMenuInfo { }
 

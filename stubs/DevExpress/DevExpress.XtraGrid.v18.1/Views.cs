@@ -438,7 +438,6 @@ namespace DevExpress.XtraGrid.Views.Base
             {
                 activeFilter = CriteriaOperator.IsEmpty(value) ? null : value;
                 ApplyFilter();
-                ColumnFilterChanged?.Invoke(this, EventArgs.Empty);
             }
         }
 
@@ -537,7 +536,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public event CellValueChangedEventHandler CellValueChanging;
         public event FocusedRowChangedEventHandler FocusedRowChanged;
         public event RowCellCustomDrawEventHandler CustomDrawCell;
-        public event EventHandler ColumnFilterChanged;
         public event EventHandler DoubleClick;
         public event EventHandler EndSorting;
 

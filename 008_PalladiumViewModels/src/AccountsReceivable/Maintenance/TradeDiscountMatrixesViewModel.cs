@@ -13,7 +13,6 @@ using Palladium.CustomControls;
 using System.Windows;
 using System.Windows.Controls;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.ViewModels.Interfaces.AccountsReceivable.Maintenance;
 using Palladium.Common.Shared;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Helpers;

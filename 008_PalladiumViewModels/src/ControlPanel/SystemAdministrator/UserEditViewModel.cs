@@ -1,6 +1,5 @@
 using GalaSoft.MvvmLight.Command;
 using Palladium.Common;
-using Palladium.Common.Modules;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
 using System;

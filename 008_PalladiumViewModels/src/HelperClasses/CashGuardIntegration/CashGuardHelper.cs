@@ -7,7 +7,6 @@ using System.Windows;
 
 namespace Palladium.ViewModels.HelperClasses.CashGuardIntegration
 {
-    using CashGuardAPI;
 
     /// <summary>
     /// Wraps one CashGuardIntegration instance for the current user. Every public operation returns

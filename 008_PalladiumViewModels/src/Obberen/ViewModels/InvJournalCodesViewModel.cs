@@ -1,9 +1,9 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository;
-using Obberen.Entities;
-using NorreLio.Obberen.Common.Settings;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository;
+using Palladium.Entities;
+using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -12,7 +12,7 @@ using System.Text;
 using System.Threading.Tasks;
 using System.Windows;
 
-namespace Obberen.ViewModels
+namespace Palladium.ViewModels
 {
     /// <summary>
     /// View model for the inventory journal code screens: keeps the full list of codes, derives a

@@ -1,12 +1,12 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using Obberen.CustomControls;
-using Obberen.Entities;
+using Palladium.CustomControls;
+using Palladium.Entities;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
 
-namespace Obberen.ViewModels
+namespace Palladium.ViewModels
 {
     /// <summary>
     /// View model for the upsell selection dialog. One button toggles between selecting and

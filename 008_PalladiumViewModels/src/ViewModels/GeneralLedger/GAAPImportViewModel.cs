@@ -1,11 +1,8 @@
 using GalaSoft.MvvmLight.Command;
 using Palladium.BusinessService;
-using Palladium.BusinessService.Services;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Common.Shared.CommonAccessDB;
 using Palladium.CustomControls;
-using Palladium.DataAccess.CommonAccess;
 using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.ControlPanel.CompanySetup;
 using Palladium.Entities.CommonEntity;

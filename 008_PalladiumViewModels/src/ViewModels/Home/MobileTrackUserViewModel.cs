@@ -2,7 +2,7 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Common;
+using Palladium.Common;
 using System;
 
 namespace Palladium.ViewModels.ViewModels.Home

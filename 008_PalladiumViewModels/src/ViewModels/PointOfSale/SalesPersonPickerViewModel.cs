@@ -1,4 +1,3 @@
-using Palladium.BusinessService.PointOfSale;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities;

@@ -1,5 +1,3 @@
-using PallComLib;
-using Palladium.BusinessService.PointOfSale;
 using Palladium.CustomControls;
 using Palladium.Entities.PointOfSale;
 using System;

@@ -6,13 +6,13 @@ using System.Collections.Generic;
 using System.Windows.Forms;
 using GalaSoft.MvvmLight.CommandWpf;
 using DevExpress.Data;
-using Obberen.Entities;
+using Palladium.Entities;
 using NorreLio.Obberen.ARSendEmailBLL;
 using NorreLio.Obberen.AURQSBLL.ImportExportVB;
-using Obberen.Common.Tasks;
-using Obberen.Common.Helpers;
+using Palladium.Common.Tasks;
+using Palladium.Common.Helpers;
 using NorreLio.Obberen.Common.BLL;
-using NorreLio.Obberen.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 using NorreLio.Obberen.COMSBLL;
 using NorreLio.Obberen.CommonDBTasks.CommonEntitiesDBFunc;
 using NorreLio.Obberen.CommonDBTasks.CommonEntitiesEF.CommonDBFuncEF;
@@ -32,23 +32,23 @@ using System.Threading.Tasks;
 using System.Net.Mail;
 using System.Drawing.Imaging;
 using System.IO;
-using Obberen.Common.AzureFactoryAPI;
-using Obberen.Common.StoryBoard;
-using Obberen.Common.Shared;
-using Obberen.Common.REPs;
-using Obberen.Common.Enums;
+using Palladium.Common.AzureFactoryAPI;
+using Palladium.Common.StoryBoard;
+using Palladium.Common.Shared;
+using Palladium.Common.REPs;
+using Palladium.Common.Enums;
 using DevExpress.Xpf.Charts;
-using Obberen.Common.Enums.EditCustomer;
+using Palladium.Common.Enums.EditCustomer;
 using NorreLio.Obberen.Common.Globalization;
-using Obberen.ViewModels.CustomerToItems;
+using Palladium.ViewModels.CustomerToItems;
 using NorreLio.Obberen.CommonDBTasks.EditCustomerEF.EditCustomerDBEFFuncs;
-using Obberen.ViewModels.ShoppingCart;
+using Palladium.ViewModels.ShoppingCart;
 using NorreLio.Obberen.CRMBLL;
 using NorreLio.Obberen.CommonDBTasks.POS_ServiceDB;
 using NorreLio.Obberen.QuotesBLL;
 using NorreLio.Obberen.CommonDBTasks.CommonEntitiesEF.CommonItemDBFuncEF;
 
-namespace Obberen.ViewModels.AccountsReceivable
+namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class CustomersViewModel : BaseViewModel
     {

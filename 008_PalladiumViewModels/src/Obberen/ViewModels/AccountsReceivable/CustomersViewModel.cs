@@ -1,14 +1,14 @@
-namespace Obberen.ViewModels.AccountsReceivable {
-    using Obberen.Common;
-    using Obberen.Common.Classes;
-    using Obberen.Common.Enums;
-    using Obberen.Common.Helpers;
-    using Obberen.Common.Helpers.BarChartCollection;
-    using Obberen.DataAccess.Repository;
-    using Obberen.DataAccess.Repository.AccountsReceivable;
-    using Obberen.DataAccess.Repository.ControlPanel;
-    using Obberen.Entities;
-    using Obberen.ViewModels.HelperClasses;
+namespace Palladium.ViewModels.AccountsReceivable {
+    using Palladium.Common;
+    using Palladium.Common.Classes;
+    using Palladium.Common.Enums;
+    using Palladium.Common.Helpers;
+    using Palladium.Common.Helpers.BarChartCollection;
+    using Palladium.DataAccess.Repository;
+    using Palladium.DataAccess.Repository.AccountsReceivable;
+    using Palladium.DataAccess.Repository.ControlPanel;
+    using Palladium.Entities;
+    using Palladium.ViewModels.HelperClasses;
     using System;
     using System.Collections.Generic;
     using System.Collections.ObjectModel;

@@ -8,23 +8,21 @@ using System.Windows.Forms;
 using DevExpress.Mvvm;
 using DevExpress.Xpf.Grid;
 using GalaSoft.MvvmLight.Command;
-using Obberen.Common;
-using Obberen.Common.Enums;
-using Obberen.Common.Helpers;
-using Obberen.Common.Shared;
-using NorreLio.Obberen.Common.Tax;
-using Obberen.CustomControls;
-using Obberen.CustomControls.General;
-using Obberen.Entities;
-using Obberen.Model;
-using Obberen.Reports;
-using Obberen.ViewModels.HelperClasses;
-using Obberen.ViewModels.Inventory;
-using Obberen.ViewModels.General;
-using static Obberen.Common.Enums.EnumHelper;
-using MessageBox = Obberen.CustomControls.General.MessageBox;
+using Palladium.Common;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using NorreLio.Palladium.Common.Tax;
+using Palladium.CustomControls;
+using Palladium.Entities;
+using Palladium.Model;
+using Palladium.Reports;
+using Palladium.ViewModels.HelperClasses;
+using Palladium.ViewModels.Inventory;
+using static Palladium.Common.Enums.EnumHelper;
+using MessageBox = Palladium.CustomControls.General.MessageBox;
 
-namespace Obberen.ViewModels.AccountsReceivable
+namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class FreehandQuotesViewModel : BaseViewModel
     {

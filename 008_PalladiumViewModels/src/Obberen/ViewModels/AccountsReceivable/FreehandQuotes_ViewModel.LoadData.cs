@@ -6,16 +6,16 @@ using System.Runtime.Serialization;
 using System.Threading.Tasks;
 
 using GalaSoft.MvvmLight.Command;
-using NorreLio.Obberen.Common.Tax;
+using NorreLio.Palladium.Common.Tax;
 using DevExpress.Xpf.Bars;
 
-using Obberen.Entities;
-using Obberen.Entities.AccountsReceivable;
-using Obberen.CustomControls;
-using Obberen.Common.Shared;
-using Obberen.Common.Enums;
+using Palladium.Entities;
+using Palladium.Entities.AccountsReceivable;
+using Palladium.CustomControls;
+using Palladium.Common.Shared;
+using Palladium.Common.Enums;
 
-namespace Obberen.ViewModels.AccountsReceivable
+namespace Palladium.ViewModels.AccountsReceivable
 {
     /// <summary>
     /// This partial class contains all of the methods that

@@ -1,6 +1,6 @@
 #region Using Directives
-using Obberen.Common.Helpers;
-using Obberen.DataAccess.Repository.AccountsReceivable;
+using Palladium.Common.Helpers;
+using Palladium.DataAccess.Repository.AccountsReceivable;
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
@@ -9,18 +9,18 @@ using System.Net;
 using System.Threading.Tasks;
 using GalaSoft.MvvmLight.CommandWpf;
 using GalaSoft.MvvmLight.Messaging;
-using Obberen.Common.Enums;
-using NorreLio.Obberen.Common.Settings;
-using Obberen.Common.Shared;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository;
-using Obberen.Entities;
-using Obberen.Reports;
-using Obberen.ViewModels.HelperClasses;
-using ERPConstants = Obberen.ViewModels.AcumaticaWebReference;
+using Palladium.Common.Enums;
+using NorreLio.Palladium.Common.Settings;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository;
+using Palladium.Entities;
+using Palladium.Reports;
+using Palladium.ViewModels.HelperClasses;
+using ERPConstants = Palladium.ViewModels.AcumaticaWebReference;
 #endregion
 
-namespace Obberen.ViewModels.AccountsReceivable
+namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class SalesViewModel : BaseViewModel, IDataErrorInfo
     {

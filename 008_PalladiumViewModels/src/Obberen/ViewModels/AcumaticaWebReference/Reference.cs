@@ -1,4 +1,4 @@
-namespace Obberen.ViewModels.AcumaticaWebReference {
+namespace Palladium.ViewModels.AcumaticaWebReference {
     using System.Diagnostics;
     using System.Xml.Serialization;
     using System;

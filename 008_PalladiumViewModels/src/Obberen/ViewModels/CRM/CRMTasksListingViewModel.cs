@@ -1,14 +1,14 @@
 using GalaSoft.MvvmLight.Command;
-using Obberen.Common.Enums;
-using Obberen.Common.Helpers;
-using Obberen.Common.Shared;
-using NorreLio.Obberen.Common.Settings;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository.AccountsReceivable;
-using Obberen.DataAccess.Repository.CRM;
-using Obberen.Entities;
-using Obberen.ViewModels.HelperClasses;
-using Obberen.ViewModels.ReportViewer;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using NorreLio.Palladium.Common.Settings;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository.AccountsReceivable;
+using Palladium.DataAccess.Repository.CRM;
+using Palladium.Entities;
+using Palladium.ViewModels.HelperClasses;
+using Palladium.ViewModels.ReportViewer;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -17,7 +17,7 @@ using System.Data;
 using System.IO;
 using System.Linq;
 
-namespace Obberen.ViewModels.CRM
+namespace Palladium.ViewModels.CRM
 {
     public class CRMTasksListingViewModel : BaseViewModel
     {

@@ -10,15 +10,15 @@ using System.Windows.Data;
 using System.Reflection;
 using DevExpress.Xpf.Core;
 using GalaSoft.MvvmLight.CommandWpf;
-using Obberen.DataAccess.Repository.ControlPanel;
-using Obberen.CustomControls;
-using Obberen.ViewModels.HelperClasses;
-using Obberen.ViewModels;
-using Obberen.Entities;
-using NorreLio.Obberen.Common.Settings;
-using AcctToFind = Obberen.Common.Enums.AcctToFind;
+using Palladium.DataAccess.Repository.ControlPanel;
+using Palladium.CustomControls;
+using Palladium.ViewModels.HelperClasses;
+using Palladium.ViewModels;
+using Palladium.Entities;
+using NorreLio.Palladium.Common.Settings;
+using AcctToFind = Palladium.Common.Enums.AcctToFind;
 
-namespace Obberen.ViewModels.ControlPanel
+namespace Palladium.ViewModels.ControlPanel
 {
     public class AccountPickerViewModel : BaseViewModel
     {

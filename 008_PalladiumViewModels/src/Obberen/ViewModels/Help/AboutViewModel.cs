@@ -1,9 +1,9 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using NorreLio.Obberen.Common.Settings;
-using Obberen.Common.Shared;
-using Obberen.CustomControls;
-using Obberen.ViewModels.HelperClasses;
+using NorreLio.Palladium.Common.Settings;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -13,7 +13,7 @@ using System.Globalization;
 using System.IO;
 using System.Windows.Forms;
 
-namespace Obberen.ViewModels.Help
+namespace Palladium.ViewModels.Help
 {
     public class AboutViewModel : BaseViewModel
     {

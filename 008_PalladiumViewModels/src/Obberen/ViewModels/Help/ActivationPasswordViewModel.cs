@@ -1,14 +1,12 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using Obberen.Common.Privilege;
-using NorreLio.Obberen.Common.Settings;
-using Obberen.Common.Shared;
-using Obberen.CustomControls;
-using Obberen.CustomControls.Controls;
+using NorreLio.Palladium.Common.Settings;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
 using System;
 using System.Windows.Forms;
 
-namespace Obberen.ViewModels.Help
+namespace Palladium.ViewModels.Help
 {
     public class ActivationPasswordViewModel : BaseViewModel
     {

@@ -1,14 +1,14 @@
 using System;
 using System.Collections.Generic;
 using System.Threading.Tasks;
-using Obberen.Common.Enums;
-using Obberen.Common.Helpers;
-using NorreLio.Obberen.Common.Settings;
-using Obberen.DataAccess.Repository;
-using Obberen.Entities;
-using ArgumentException = Obberen.Common.Helpers.ArgumentException;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
+using NorreLio.Palladium.Common.Settings;
+using Palladium.DataAccess.Repository;
+using Palladium.Entities;
+using ArgumentException = Palladium.Common.Helpers.ArgumentException;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>
     /// Checks whether a journal entry's amounts can be spread over cost centres, then either opens

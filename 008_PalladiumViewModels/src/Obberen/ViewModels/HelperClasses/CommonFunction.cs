@@ -8,16 +8,16 @@ using System.Threading.Tasks;
 using System.Windows;
 using System.Windows.Forms;
 using System.Xml;
-using Obberen.Common.Helpers;
-using Obberen.Common.Shared;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository;
-using Obberen.DataAccess.Repository.PointOfSale;
-using Obberen.Entities;
-using Obberen.Entities.PointOfSale;
-using NorreLio.Obberen.Common.Settings;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository;
+using Palladium.DataAccess.Repository.PointOfSale;
+using Palladium.Entities;
+using Palladium.Entities.PointOfSale;
+using NorreLio.Palladium.Common.Settings;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     public class CommonFunction
     {

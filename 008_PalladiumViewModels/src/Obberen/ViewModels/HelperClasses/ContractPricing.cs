@@ -2,10 +2,10 @@ using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
-using Obberen.DataAccess.Repository;
-using Obberen.Entities.CommonEntity;
+using Palladium.DataAccess.Repository;
+using Palladium.Entities.CommonEntity;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>
     /// Holds contract price bands for a contract and picks the special value that applies to a part

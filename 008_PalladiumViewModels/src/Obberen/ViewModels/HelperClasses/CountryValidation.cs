@@ -1,7 +1,7 @@
 using System.Windows;
-using NorreLio.Obberen.Common.Settings;
+using NorreLio.Palladium.Common.Settings;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>
     /// Helper class to validate functionality against particular countries

@@ -3,12 +3,12 @@ using System.Collections.Generic;
 using System.Data;
 using System.IO;
 using System.Linq;
-using Obberen.Common.Helpers;
-using Obberen.Common.Shared;
-using Obberen.Entities;
-using Obberen.Entities.Business;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using Palladium.Entities;
+using Palladium.Entities.Business;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     public class CustomLayoutHelper
     {

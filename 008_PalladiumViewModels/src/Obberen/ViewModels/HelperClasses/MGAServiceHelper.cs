@@ -6,11 +6,11 @@ using System.Net;
 using System.IO;
 
 using Newtonsoft.Json;
-using Obberen.Common.Helpers;
-using Obberen.Common.Shared;
-using Obberen.CustomControls;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>
     /// Helper class for the MGA service integration

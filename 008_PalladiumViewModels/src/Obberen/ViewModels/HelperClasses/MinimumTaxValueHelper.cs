@@ -1,23 +1,22 @@
 using GalaSoft.MvvmLight.Messaging;
-using Obberen.BusinessService;
-using Obberen.Common;
-using Obberen.Common.Enums;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository;
-using Obberen.DataAccess.Repository.CommonAccess;
-using Obberen.Entities;
-using Obberen.Entities.CommonEntity;
-using Obberen.Model;
-using NorreLio.Obberen.Common;
-using NorreLio.Obberen.Common.Tax;
+using Palladium.BusinessService;
+using Palladium.Common;
+using Palladium.Common.Enums;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository;
+using Palladium.DataAccess.Repository.CommonAccess;
+using Palladium.Entities;
+using Palladium.Entities.CommonEntity;
+using Palladium.Model;
+using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Threading.Tasks;
-using TaxLine = NorreLio.Obberen.Common.Tax.clTaxLine;
+using TaxLine = NorreLio.Palladium.Common.Tax.clTaxLine;
 
-namespace Obberen.ViewModels.HelperClasses
+namespace Palladium.ViewModels.HelperClasses
 {
     /// <summary>
     /// Applies per-item minimum tax values (MTV) to sales lines, honouring item tax-code overrides

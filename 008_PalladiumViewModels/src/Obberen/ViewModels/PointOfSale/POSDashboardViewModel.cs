@@ -1,19 +1,18 @@
-using Obberen.Common.Enums;
-using Obberen.Common.Helpers;
-using Obberen.Common.Shared;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository.PointOfSale;
-using Obberen.Entities;
-using Obberen.Entities.PointOfSale;
-using Obberen.ViewModels.Common;
-using Obberen.ViewModels.HelperClasses;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository.PointOfSale;
+using Palladium.Entities;
+using Palladium.Entities.PointOfSale;
+using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
-using PL_POSPriceOpts = NorreLio.Obberen.Common.Settings.mEntEnums.PL_POSPriceOpts;
+using PL_POSPriceOpts = NorreLio.Palladium.Common.Settings.mEntEnums.PL_POSPriceOpts;
 
-namespace Obberen.ViewModels.PointOfSale
+namespace Palladium.ViewModels.PointOfSale
 {
     public partial class POSDashboardViewModel : BaseViewModel
     {

@@ -1,4 +1,4 @@
-namespace Obberen.ViewModels.Properties {
+namespace Palladium.ViewModels.Properties {
     
     
     [global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]

@@ -16,7 +16,7 @@ using System.Windows.Threading;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
 
-namespace PPalladium.ViewModels.ControlPanel
+namespace Palladium.ViewModels.ControlPanel
 {
     public class ExchangeRatesViewModel : BaseViewModel
     {

@@ -9,7 +9,7 @@ using Palladium.Common.Helpers;
 using Palladium.Common.Services;
 using Palladium.Common;
 using Palladium.Entities;
-namespace Palladium.ViewModels.ControlPanel
+namespace Palladium.DataAccess.Repository.ControlPanel
 {
     /// <summary>
     /// Each call goes to the web API when SharedConstants.IsApiAvail is set, and otherwise to the

@@ -10,44 +10,29 @@ using System.Windows;
 using System.Windows.Controls;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using NorreLio.NorreLio.BusinessService.AccountsReceivableDB;
-using NorreLio.NorreLio.BusinessService.ComponentDB;
-using NorreLio.NorreLio.BusinessService.SetupDB;
-using NorreLio.NorreLio.BusinessService.PurchasingDB;
-using NorreLio.NorreLio.BusinessService.Shared;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common;
-using NorreLio.NorreLio.BL.AccountsReceivable;
-using NorreLio.NorreLio.BL.Inventory;
-using NorreLio.NorreLio.BL.Shared;
-using NorreLio.Palladium.Common.Services;
-using NorreLio.Palladium.Common.Shared;
-using NorreLio.Palladium.Common.Enums;
+using Palladium.Common;
+using Palladium.Common.Services;
+using Palladium.Common.Shared;
+using Palladium.Common.Enums;
 using NorreLio.Palladium.Common.Tax;
-using NorreLio.Palladium.Common.WordDocument;
-using NorreLio.Palladium.CustomControls;
-using NorreLio.Palladium.DataAccess;
-using NorreLio.Palladium.Entities;
-using NorreLio.Palladium.Entities.AccountsReceivable;
-using NorreLio.Palladium.Entities.Inventory;
-using NorreLio.Palladium.Entities.Setup;
-using NorreLio.Palladium.Entities.Shared;
-using NorreLio.Palladium.Entities.SP;
-using NorreLio.Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.Model;
-using NorreLio.Palladium.ReportFactory;
+using Palladium.CustomControls;
+using Palladium.DataAccess;
+using Palladium.Entities;
+using Palladium.Entities.AccountsReceivable;
+using Palladium.Entities.Inventory;
+using Palladium.ViewModels.HelperClasses;
+using Palladium.Model;
 using DevExpress.Xpf.Editors;
 using DevExpress.Xpf.Grid;
 using DevExpress.Xpf.PivotGrid;
 using GalaSoft.MvvmLight.Messaging;
-using NorreLio.Palladium.CustomControls.Controls;
-using NorreLio.Palladium.Viewer.SimpleReportViewer;
 using System.Windows.Threading;
 using System.Threading.Tasks;
-using static NorreLio.Palladium.ViewModels.HelperClasses.CommonProperties;
+using static Palladium.ViewModels.HelperClasses.CommonProperties;
 #endregion
 
-namespace NorreLio.Palladium.ViewModels.AccountsReceivable
+namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class SalesInvoiceViewViewModel : BaseViewModel, IDataErrorInfo
     {

@@ -1,27 +1,17 @@
-using NorreLio.Palladium.Entities;
-using NorreLio.Palladium.Entities.AccountsReceivable;
-using NorreLio.Palladium.Entities.Finance;
-using NorreLio.Palladium.Entities.Common;
-using NorreLio.Palladium.Entities.CommonEntity;
-using NorreLio.Palladium.BusinessService;
-using NorreLio.Palladium.Common;
-using NorreLio.Palladium.Common.Commands;
-using NorreLio.Palladium.Common.Enums;
-using NorreLio.Palladium.Common.Extensions;
-using NorreLio.Palladium.Common.Helpers;
+using Palladium.Entities;
+using Palladium.Entities.AccountsReceivable;
+using Palladium.Entities.CommonEntity;
+using Palladium.BusinessService;
+using Palladium.Common;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Shared;
-using NorreLio.Palladium.CustomControls;
-using NorreLio.Palladium.DataAccess.Repository;
-using NorreLio.Palladium.DataAccess.Repository.AccountsPayable;
-using NorreLio.Palladium.DataAccess.Repository.AccountsReceivable;
-using NorreLio.Palladium.DataAccess.Repository.Finance;
-using NorreLio.Palladium.DataAccess.Repository.CommonEntity;
-using NorreLio.Palladium.DataAccess.Repository.PurchaseOrders;
-using NorreLio.Palladium.DataAccess.Repository.Planning;
-using NorreLio.Palladium.Model;
-using NorreLio.Palladium.Reports;
-using NorreLio.Palladium.ViewModels.PurchaseOrders;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository;
+using Palladium.DataAccess.Repository.AccountsReceivable;
+using Palladium.Model;
+using Palladium.Reports;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -30,23 +20,13 @@ using System.Dynamic;
 using System.Linq;
 using DevExpress.Mvvm;
 using System.Collections.ObjectModel;
-using NorreLio.Palladium.Common.Helpers.Settings;
-using NorreLio.Palladium.ViewModels.HelperClasses;
-using NorreLio.Common.Report.Entities;
-using NorreLio.Palladium.Report.CS.ReportStructure.ReportStructureFactory;
-using NorreLio.Palladium.Report.CS.ReportStructure;
+using Palladium.ViewModels.HelperClasses;
 using GrapeCity.ActiveReports.Preview.Controls;
-using NorreLio.Palladium.Report.CS.UserReport;
-using NorreLio.Palladium.Report.CS.HelperClasses;
-using NorreLio.Palladium.Report.CS.ReportSetting;
-using NorreLio.Report.User;
 using ActiveReport = GrapeCity.ActiveReports.SectionReport;
 
-using NorreLio.Palladium.Common.Helpers.Localization;
 using System.ServiceModel;
-using NorreLio.Palladium.Common.Helpers.Local;
 
-namespace NorreLio.Palladium.ViewModels.AccountsReceivable
+namespace Palladium.ViewModels.AccountsReceivable
 {
     public partial class SalesViewModel : BaseViewModel, IDataErrorInfo
     {

@@ -1,13 +1,13 @@
-using Obberen.BusinessService.AccountsReceivable;
-using Obberen.Common;
-using Obberen.Common.Services;
-using Obberen.Entities;
+using Palladium.BusinessService.AccountsReceivable;
+using Palladium.Common;
+using Palladium.Common.Services;
+using Palladium.Entities;
 using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Threading.Tasks;
 
-namespace Obberen.DataAccess.Repository.AccountsReceivable
+namespace Palladium.DataAccess.Repository.AccountsReceivable
 {
     /// <summary>
     /// Repository for sending customer price lists; each call goes to the web service when

@@ -2,12 +2,12 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Threading.Tasks;
-using Obberen.BusinessService.AccountsReceivable;
-using Obberen.Common;
-using Obberen.Common.Services;
-using Obberen.Entities;
+using Palladium.BusinessService.AccountsReceivable;
+using Palladium.Common;
+using Palladium.Common.Services;
+using Palladium.Entities;
 
-namespace Obberen.DataAccess.Repository.AccountsReceivable
+namespace Palladium.DataAccess.Repository.AccountsReceivable
 {
     /// <summary>
     /// Repository for delivery advice documents; every member chooses between the remote API and

@@ -1,21 +1,21 @@
 using System;
 using System.Linq;
-using Obberen.Model;
+using Palladium.Model;
 using System.Data;
 using System.Data.SqlClient;
 using System.Collections;
 using System.Collections.Generic;
-using Obberen.Common;
-using Obberen.BusinessService;
-using Obberen.Entities;
-using Obberen.Entities.CommonEntity;
-using Obberen.BusinessService.AccountsReceivable;
-using Obberen.Entities.AccountsReceivable;
+using Palladium.Common;
+using Palladium.BusinessService;
+using Palladium.Entities;
+using Palladium.Entities.CommonEntity;
+using Palladium.BusinessService.AccountsReceivable;
+using Palladium.Entities.AccountsReceivable;
 using System.Threading.Tasks;
-using Obberen.Common.Services;
-using Obberen.Common.Helpers;
+using Palladium.Common.Services;
+using Palladium.Common.Helpers;
 
-namespace Obberen.DataAccess.Repository.AccountsReceivable
+namespace Palladium.DataAccess.Repository.AccountsReceivable
 {
     /// <summary>
     /// Repository for free-form sales quotes. Every member follows one pattern: if

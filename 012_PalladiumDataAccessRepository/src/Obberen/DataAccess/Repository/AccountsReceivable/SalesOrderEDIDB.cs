@@ -1,7 +1,7 @@
-using Obberen.BusinessService.AccountsReceivable;
-using Obberen.Common;
-using Obberen.Common.Services;
-using Obberen.Entities;
+using Palladium.BusinessService.AccountsReceivable;
+using Palladium.Common;
+using Palladium.Common.Services;
+using Palladium.Entities;
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -9,7 +9,7 @@ using System.Collections.ObjectModel;
 using System.Linq;
 using System.Threading.Tasks;
 
-namespace Obberen.DataAccess.Repository.AccountsReceivable
+namespace Palladium.DataAccess.Repository.AccountsReceivable
 {
     /// <summary>
     /// Repository for EDI sales order setups, switching between the remote API and the local

@@ -1,13 +1,13 @@
 using System;
 using System.Collections;
 using System.Threading.Tasks;
-using NorreLio.Obberen.Common.Tax;
-using Obberen.Entities.PointOfSale;
-using Obberen.BusinessService.PointOfSale;
-using Obberen.Common.Services;
-using Obberen.Common;
+using NorreLio.Palladium.Common.Tax;
+using Palladium.Entities.PointOfSale;
+using Palladium.BusinessService.PointOfSale;
+using Palladium.Common.Services;
+using Palladium.Common;
 
-namespace Obberen.DataAccess.Repository.PointOfSale
+namespace Palladium.DataAccess.Repository.PointOfSale
 {
     /// <summary>
     /// Repository for the point-of-sale discount account lookup, served by the API or the local

@@ -2,12 +2,12 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Threading.Tasks;
-using Obberen.Entities.PointOfSale;
-using Obberen.Entities;
-using Obberen.BusinessService.PointOfSale;
-using Obberen.Common.Services;
-using Obberen.Common;
-namespace Obberen.DataAccess.Repository.PointOfSale
+using Palladium.Entities.PointOfSale;
+using Palladium.Entities;
+using Palladium.BusinessService.PointOfSale;
+using Palladium.Common.Services;
+using Palladium.Common;
+namespace Palladium.DataAccess.Repository.PointOfSale
 {
     /// <summary>
     /// Repository for bill-of-materials lookups and saving at the point of sale.

@@ -2,12 +2,12 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Threading.Tasks;
-using Obberen.BusinessService.SMS;
-using Obberen.Common;
-using Obberen.Common.Services;
-using Obberen.Entities;
+using Palladium.BusinessService.SMS;
+using Palladium.Common;
+using Palladium.Common.Services;
+using Palladium.Entities;
 
-namespace Obberen.DataAccess.Repository.SMS
+namespace Palladium.DataAccess.Repository.SMS
 {
     /// <summary>
     /// Repository for debt-collection listings, collection periods and the messages produced for

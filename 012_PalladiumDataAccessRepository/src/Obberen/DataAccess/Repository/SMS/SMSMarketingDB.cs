@@ -2,13 +2,13 @@ using System;
 using System.Threading.Tasks;
 using System.Collections;
 using System.Collections.Generic;
-using Obberen.Entities;
-using Obberen.BusinessService.SMS;
-using Obberen.Common.Services;
-using Obberen.Common;
-using Obberen.Common.Helpers;
+using Palladium.Entities;
+using Palladium.BusinessService.SMS;
+using Palladium.Common.Services;
+using Palladium.Common;
+using Palladium.Common.Helpers;
 
-namespace Obberen.DataAccess.Repository.SMS
+namespace Palladium.DataAccess.Repository.SMS
 {
     /// <summary>
     /// Repository for choosing marketing customers and the lookup lists used to filter them, served

@@ -3,12 +3,12 @@ using System.Threading.Tasks;
 using System.Collections;
 using System.Collections.Generic;
 using System.Linq;
-using Obberen.Entities;
-using Obberen.BusinessService.SMS;
-using Obberen.Common.Services;
-using Obberen.Common;
+using Palladium.Entities;
+using Palladium.BusinessService.SMS;
+using Palladium.Common.Services;
+using Palladium.Common;
 
-namespace Obberen.DataAccess.Repository.SMS
+namespace Palladium.DataAccess.Repository.SMS
 {
     /// <summary>
     /// Repository for the text-message history: listing, adding, editing, deleting and clearing

@@ -2,12 +2,12 @@ using System;
 using System.Threading.Tasks;
 using System.Collections.Generic;
 using System.Linq;
-using Obberen.Entities;
-using Obberen.BusinessService.SMS;
-using Obberen.Common.Services;
-using Obberen.Common;
+using Palladium.Entities;
+using Palladium.BusinessService.SMS;
+using Palladium.Common.Services;
+using Palladium.Common;
 
-namespace Obberen.DataAccess.Repository.SMS
+namespace Palladium.DataAccess.Repository.SMS
 {
     /// <summary>
     /// Repository for text-message reminders; each call goes to the web API or the local reminder

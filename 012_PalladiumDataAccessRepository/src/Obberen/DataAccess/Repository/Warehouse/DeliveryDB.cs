@@ -1,13 +1,13 @@
 using System.Collections.Generic;
 using System.Linq;
-using Obberen.BusinessService.Warehouse;
-using Obberen.Common;
-using Obberen.Entities;
+using Palladium.BusinessService.Warehouse;
+using Palladium.Common;
+using Palladium.Entities;
 using System.Threading.Tasks;
-using Obberen.Common.Services;
+using Palladium.Common.Services;
 using System.Collections;
 
-namespace Obberen.DataAccess.Repository.Warehouse
+namespace Palladium.DataAccess.Repository.Warehouse
 {
 
     /// <summary>

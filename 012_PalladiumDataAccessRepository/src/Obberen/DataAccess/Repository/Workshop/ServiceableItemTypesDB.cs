@@ -1,14 +1,14 @@
-using Obberen.BusinessService.Workshop;
-using Obberen.Entities;
+using Palladium.BusinessService.Workshop;
+using Palladium.Entities;
 using System.Threading.Tasks;
-using Obberen.Common.Services;
+using Palladium.Common.Services;
 using System.Collections;
 using System.Collections.Generic;
 using System.Linq;
-using Obberen.BusinessService;
-using Obberen.Common;
+using Palladium.BusinessService;
+using Palladium.Common;
 
-namespace Obberen.DataAccess.Repository.Workshop
+namespace Palladium.DataAccess.Repository.Workshop
 {
 
     /// <summary>

@@ -1,15 +1,15 @@
 using System.Collections;
-using Obberen.BusinessService.Workshop;
-using Obberen.Common;
-using Obberen.Common.Helpers;
-using Obberen.Common.Services;
-using Obberen.Entities;
-using Obberen.Entities.Workshop;
+using Palladium.BusinessService.Workshop;
+using Palladium.Common;
+using Palladium.Common.Helpers;
+using Palladium.Common.Services;
+using Palladium.Entities;
+using Palladium.Entities.Workshop;
 using System;
 using System.Collections.Generic;
 using System.Threading.Tasks;
 
-namespace Obberen.DataAccess.Repository.Workshop
+namespace Palladium.DataAccess.Repository.Workshop
 {
     /// <summary>
     /// Fetches Histor JOb Report data

@@ -1,14 +1,14 @@
 using System.Collections;
-using Obberen.BusinessService.Workshop;
-using Obberen.Common;
-using Obberen.Common.Enums;
-using Obberen.Common.Services;
-using Obberen.Entities;
+using Palladium.BusinessService.Workshop;
+using Palladium.Common;
+using Palladium.Common.Enums;
+using Palladium.Common.Services;
+using Palladium.Entities;
 using System;
 using System.Collections.Generic;
 using System.Threading.Tasks;
 
-namespace Obberen.DataAccess.Repository.Workshop
+namespace Palladium.DataAccess.Repository.Workshop
 {
     public class WSResourceUsageReportDB
     {

@@ -1,11 +1,11 @@
-using Obberen.BusinessService.Workshop;
-using Obberen.Entities;
+using Palladium.BusinessService.Workshop;
+using Palladium.Entities;
 using System.Threading.Tasks;
-using Obberen.Common.Services;
+using Palladium.Common.Services;
 using System.Collections.Generic;
-using Obberen.Common;
+using Palladium.Common;
 
-namespace Obberen.DataAccess.Repository.Workshop
+namespace Palladium.DataAccess.Repository.Workshop
 {
     /// <summary>
     /// DB Class

@@ -1,19 +1,19 @@
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;
-using Obberen.Common.Helpers;
-using Obberen.CustomControls;
-using Obberen.DataAccess.Repository.ControlPanel.CompanySetup;
-using Obberen.Entities;
-using Obberen.Entities.CommonEntity.GAAP;
-using Obberen.ViewModels.HelperClasses;
-using NorreLio.Obberen.Common.Tax;
+using Palladium.Common.Helpers;
+using Palladium.CustomControls;
+using Palladium.DataAccess.Repository.ControlPanel.CompanySetup;
+using Palladium.Entities;
+using Palladium.Entities.CommonEntity.GAAP;
+using Palladium.ViewModels.HelperClasses;
+using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
-using static Obberen.ViewModels.HelperClasses.GAAPServiceHelper;
+using static Palladium.ViewModels.HelperClasses.GAAPServiceHelper;
 
-namespace Obberen.ViewModels.ViewModels.ControlPanel.CompanySetup
+namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
 {
     public class GAAPStoreSetupViewModel : BaseViewModel
     {
