@@ -11,7 +11,7 @@ namespace Palladium.Common
     /// <summary>
     /// Interaction logic for ProjectsAllocations.xaml
     /// </summary>
-    public partial class ProjectsAllocations : ViewBase
+    public partial class ProjectsAllocations : Views.ViewBase
     {
         /// <summary>
         /// The window keeps the view model it was given, so the handlers wired here act on the

@@ -30,7 +30,7 @@ using System.Windows.Controls.Primitives;
 
 namespace Palladium.PointOfSale
 {
-    public partial class CommonImageViewerPOS : ViewBase
+    public partial class CommonImageViewerPOS : Views.ViewBase
     {
         private CommonImageViewerViewModel _commonImageViewerViewModel;
 

@@ -18,7 +18,7 @@ namespace Palladium.PointOfSale
     /// <summary>
     /// Interaction logic for ItemCategoryFilterPOS.xaml
     /// </summary>
-    public partial class ItemCategoryFilterPOS : ViewBase
+    public partial class ItemCategoryFilterPOS : Views.ViewBase
     {
         /// <summary>
         /// Shared with the caller. The TwoWay bindings write each pick straight into it, so the

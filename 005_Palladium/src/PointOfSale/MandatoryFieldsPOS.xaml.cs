@@ -16,7 +16,7 @@ using Palladium.Views;
 
 namespace Palladium.PointOfSale
 {
-    public partial class MandatoryFieldsPOS : ViewBase
+    public partial class MandatoryFieldsPOS : Views.ViewBase
     {
         public string MandatoryMessage = "This is mandatory field.";
 

@@ -9,7 +9,7 @@ namespace Palladium.Business.BankManager
 	/// <summary>
 	/// Interaction logic for CustomLayout.xaml
 	/// </summary>
-	public partial class CustomLayout : ViewBase
+	public partial class CustomLayout : Views.ViewBase
 	{
 		/// <summary>
 		/// This window creates its own view model, so nothing outside this class holds it.

@@ -12,7 +12,7 @@ using Palladium.Views;
 
 namespace Palladium.ControlPanel.CompanySetup
 {
-    public partial class GAAPCustomerMap : ViewBase
+    public partial class GAAPCustomerMap : Views.ViewBase
     {
         private readonly GAAPImportViewModel _gAAPImportViewModel;
 

@@ -3,7 +3,7 @@
 using System.Windows;
 using System.Windows.Controls;
 using DevExpress.Xpf.Editors;
-using NorreLio.Palladium.Common.Settings.mEnums;
+using static NorreLio.Palladium.Common.Settings.mEnums;
 using Palladium.Common.Enums;
 using Palladium.ViewModels;
 using Palladium.ViewModels.ControlPanel;
@@ -15,7 +15,7 @@ using Palladium.Views.ControlPanel;
 
 namespace Palladium.ControlPanel.CompanySetup
 {
-    public partial class GAAPDepartmentMap : ViewBase
+    public partial class GAAPDepartmentMap : Views.ViewBase
     {
         private readonly GAAPImportViewModel _gAAPImportViewModel;
 

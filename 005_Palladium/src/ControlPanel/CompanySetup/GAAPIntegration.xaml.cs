@@ -11,7 +11,7 @@ using Palladium.Views;
 
 namespace Palladium.ControlPanel.CompanySetup
 {
-    public partial class GAAPIntegration : ViewBase
+    public partial class GAAPIntegration : Views.ViewBase
     {
         private readonly GAAPIntegrationViewModel _gAAPIntegrationViewModel;
 

@@ -9,7 +9,7 @@ namespace Palladium.ControlPanel.CompanySetup
     using Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup;
     using Palladium.Views;
     using Palladium.Views.ControlPanel;
-    using NorreLio.Palladium.Common.Settings.mEnums;
+    using static NorreLio.Palladium.Common.Settings.mEnums;
     using System;
     using System.ComponentModel;
     using System.Windows;

@@ -5,7 +5,7 @@ namespace Palladium.ControlPanel.CompanySetup
     using Palladium.ViewModels.ControlPanel;
     using Palladium.ViewModels.ViewModels.GeneralLedger;
     using Palladium.Views.ControlPanel;
-    using NorreLio.Palladium.Common.Settings.mEnums;
+    using static NorreLio.Palladium.Common.Settings.mEnums;
     using System.ComponentModel;
     using System.Windows;
 

@@ -1,25 +1,25 @@
 using DevExpress.Xpf.Editors.Settings;
 using DevExpress.Xpf.Grid;
-using NorreLio.Obberen.Common.Common;
-using NorreLio.Obberen.Common.Settings;
+using NorreLio.Palladium.Common;
+using NorreLio.Palladium.Common.Settings;
 using System.Collections.Generic;
-using Obberen.ViewModels;
-using Obberen.Entities;
+using Palladium.ViewModels;
+using Palladium.Entities;
 using System.ComponentModel;
 
-namespace Obberen.Views
+namespace Palladium.Views
 {
     /// <summary>
     /// Interaction logic for ItemWeight.xaml
     /// </summary>
     public partial class ItemWeight : ViewBase
     {
-        private Obberen.ViewModels.ItemWeightViewModel _itemWeightViewModel;
+        private Palladium.ViewModels.ItemWeightViewModel _itemWeightViewModel;
 
         public ItemWeight(List<ItemWeightListEntity> itemWeightList)
         {
             InitializeComponent();
-            _itemWeightViewModel = new Obberen.ViewModels.ItemWeightViewModel(itemWeightList);
+            _itemWeightViewModel = new Palladium.ViewModels.ItemWeightViewModel(itemWeightList);
             _itemWeightViewModel.EventCloseForm += new ItemWeightViewModel.DlgtCloseForm(ItemWeightViewModel_EventCloseForm);
             this.DataContext = _itemWeightViewModel;
         }

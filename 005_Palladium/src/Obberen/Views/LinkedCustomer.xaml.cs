@@ -1,18 +1,18 @@
-using NorreLio.Obberen.Common.Common;
-using Obberen.ViewModels;
-using static NorreLio.Obberen.Common.Settings.mEntEnums;
+using NorreLio.Palladium.Common;
+using Palladium.ViewModels;
+using static NorreLio.Palladium.Common.Settings.mEntEnums;
 using DevExpress.Xpf.Grid;
 
-namespace Obberen.Views
+namespace Palladium.Views
 {
     /// <summary>
     /// Interaction logic for LinkedCustomer.xaml
     /// </summary>
     public partial class LinkedCustomer : ViewBase
     {
-        private Obberen.ViewModels.LinkedCustomerViewModel _linkedCustomerViewModel;
+        private Palladium.ViewModels.LinkedCustomerViewModel _linkedCustomerViewModel;
 
-        public LinkedCustomer(Obberen.ViewModels.LinkedCustomerViewModel linkedCustomerViewModel)
+        public LinkedCustomer(Palladium.ViewModels.LinkedCustomerViewModel linkedCustomerViewModel)
         {
             InitializeComponent();
             this._linkedCustomerViewModel = linkedCustomerViewModel;

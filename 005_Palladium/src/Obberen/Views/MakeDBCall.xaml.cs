@@ -1,9 +1,9 @@
-using NorreLio.Obberen.Common.Common;
-using NorreLio.Obberen.Common.Settings;
+using NorreLio.Palladium.Common;
+using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Threading;
 
-namespace Obberen.Views
+namespace Palladium.Views
 {
     /// <summary>
     /// Interaction logic for MakeDBCall.xaml

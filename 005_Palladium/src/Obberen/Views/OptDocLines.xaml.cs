@@ -1,30 +1,30 @@
 using DevExpress.Xpf.Editors.Settings;
 using DevExpress.Xpf.Grid;
-using NorreLio.Obberen.Common.Common;
-using NorreLio.Obberen.Common.Settings;
+using NorreLio.Palladium.Common;
+using NorreLio.Palladium.Common.Settings;
 using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
-using Obberen.ViewModels;
-using Obberen.Entities;
+using Palladium.ViewModels;
+using Palladium.Entities;
 using DevExpress.Data;
 using System.Windows.Input;
 using DevExpress.Xpf.Editors;
 using System.Windows.Forms;
 
-namespace Obberen.Views
+namespace Palladium.Views
 {
     /// <summary>
     /// Interaction logic for OptDocLines.xaml
     /// </summary>
     public partial class OptDocLines : ViewBase
     {
-        private Obberen.ViewModels.OptDocLinesViewModel _optDocLinesViewModel;
-        private List<Obberen.Entities.OptDocLinesGridDataFillEntity> _optDocLinesGridDataFillEntity;
+        private Palladium.ViewModels.OptDocLinesViewModel _optDocLinesViewModel;
+        private List<Palladium.Entities.OptDocLinesGridDataFillEntity> _optDocLinesGridDataFillEntity;
         
 
-        public OptDocLines(Obberen.ViewModels.OptDocLinesViewModel opDocLinesViewModel, List<Obberen.Entities.OptDocLinesGridDataFillEntity> optDocLinesGridDataFillEntity)
+        public OptDocLines(Palladium.ViewModels.OptDocLinesViewModel opDocLinesViewModel, List<Palladium.Entities.OptDocLinesGridDataFillEntity> optDocLinesGridDataFillEntity)
         {
             InitializeComponent();
 
@@ -113,7 +113,7 @@ namespace Obberen.Views
             }
             catch (Exception excp)
             {
-                Obberen.CustomControls.ErrorDialog.ShowDialog(excp, false);
+                Palladium.CustomControls.ErrorDialog.ShowDialog(excp, false);
             }
         }
 
@@ -177,7 +177,7 @@ namespace Obberen.Views
             }
             catch (Exception excp)
             {
-                Obberen.CustomControls.ErrorDialog.ShowDialog(excp, false);
+                Palladium.CustomControls.ErrorDialog.ShowDialog(excp, false);
             }
             // An exception is shown to the user and then still counts as passing the check.
             return true; ;
@@ -216,7 +216,7 @@ namespace Obberen.Views
             }
             catch (Exception excp)
             {
-                Obberen.CustomControls.ErrorDialog.ShowDialog(excp, false);
+                Palladium.CustomControls.ErrorDialog.ShowDialog(excp, false);
             }
         }
 
@@ -240,7 +240,7 @@ namespace Obberen.Views
             }
             catch (Exception excp)
             {
-                Obberen.CustomControls.ErrorDialog.ShowDialog(excp, false);
+                Palladium.CustomControls.ErrorDialog.ShowDialog(excp, false);
             }
             
 
@@ -288,7 +288,7 @@ namespace Obberen.Views
             }
             catch (Exception excp)
             {
-                Obberen.CustomControls.ErrorDialog.ShowDialog(excp, false);
+                Palladium.CustomControls.ErrorDialog.ShowDialog(excp, false);
             }
         }
 

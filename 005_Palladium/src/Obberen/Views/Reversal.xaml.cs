@@ -1,21 +1,21 @@
 using DevExpress.Xpf.Printing;
 
-namespace Obberen.Views
+namespace Palladium.Views
 {
     /// <summary>
     /// Interaction logic for Reversal.xaml
     /// </summary>
     public partial class Reversal : ViewBase
     {
-        private Obberen.ViewModels.ReversalViewModel _reversalViewModel;
+        private Palladium.ViewModels.ReversalViewModel _reversalViewModel;
 
-        public Reversal(Obberen.ViewModels.ReversalViewModel reversalViewModel)
+        public Reversal(Palladium.ViewModels.ReversalViewModel reversalViewModel)
         {
             InitializeComponent();
             this.DataContext = reversalViewModel;
             this._reversalViewModel = reversalViewModel;
             // The handler is never detached, so the view model keeps a reference to this window.
-            this._reversalViewModel.EventCloseReversalForm += new Obberen.ViewModels.ReversalViewModel.DlgtCloseReversalForm(_reversalViewModel_EventCloseReversalForm);
+            this._reversalViewModel.EventCloseReversalForm += new Palladium.ViewModels.ReversalViewModel.DlgtCloseReversalForm(_reversalViewModel_EventCloseReversalForm);
         }
 
         private void _reversalViewModel_EventCloseReversalForm(bool isOkClick)

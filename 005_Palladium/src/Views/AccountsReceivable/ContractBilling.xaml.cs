@@ -28,7 +28,6 @@ using Palladium.ViewModels.ReportViewer;
 using Palladium.ViewModels.Setup;
 using Palladium.Views.ControlPanel;
 using Palladium.Views.CRM;
-using Palladium.Views.Report;
 using Palladium.Views.ReportViewer;
 using Palladium.Views.Warehouse;
 using NorreLio.Palladium.Common;

@@ -15,7 +15,7 @@ namespace Palladium.Views.Business
     /// <summary>
     /// Interaction logic for BankConfigurationAdd.xaml
     /// </summary>
-    public partial class BankConfigurationAdd : ViewBase
+    public partial class BankConfigurationAdd : Views.ViewBase
     {
         private BankConfigurationsViewModel _bankConfigurationViewModel;
         /// <summary>

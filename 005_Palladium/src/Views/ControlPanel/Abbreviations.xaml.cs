@@ -1,6 +1,5 @@
 using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.Entry;
-using Palladium.Views.Common.CustomInteraction;
 
 namespace Palladium.Views.ControlPanel
 {

@@ -11,7 +11,6 @@ using Palladium.Entities.Controlpanel;
 using Palladium.CustomControls;
 using Palladium.Views;
 using System.Windows.Forms;
-using Palladium.Views.Administration;
 using DevExpress.Xpf.Grid;
 
 namespace Palladium.Views.ControlPanel

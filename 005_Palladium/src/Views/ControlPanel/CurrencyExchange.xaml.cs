@@ -1,4 +1,4 @@
-using PPalladium.ViewModels.ControlPanel;
+using Palladium.ViewModels.ControlPanel;
 using Palladium.Common;
 
 namespace Palladium.Views.ControlPanel

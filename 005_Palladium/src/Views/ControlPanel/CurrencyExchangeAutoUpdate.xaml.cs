@@ -1,4 +1,4 @@
-using PPalladium.ViewModels.ControlPanel;
+using Palladium.ViewModels.ControlPanel;
 using System.ComponentModel;
 using System.Windows;
 using System.Windows.Controls;
@@ -11,9 +11,9 @@ namespace Palladium.Views.ControlPanel
     /// </summary>
     public partial class CurrencyExchangeAutoUpdate : ViewBase
     {
-        private PPalladium.ViewModels.ControlPanel.ExchangeRatesViewModel _exchangeRatesViewModel;
+        private Palladium.ViewModels.ControlPanel.ExchangeRatesViewModel _exchangeRatesViewModel;
 
-        public CurrencyExchangeAutoUpdate(PPalladium.ViewModels.ControlPanel.ExchangeRatesViewModel exchangeRatesViewModel)
+        public CurrencyExchangeAutoUpdate(Palladium.ViewModels.ControlPanel.ExchangeRatesViewModel exchangeRatesViewModel)
         {
             InitializeComponent();
 
@@ -21,7 +21,7 @@ namespace Palladium.Views.ControlPanel
             // The view model closes this window through this event; the handler is removed in
             // OnClosing.
             this._exchangeRatesViewModel.eventCloseAutoUpdateForm +=
-                new PPalladium.ViewModels.ControlPanel.ExchangeRatesViewModel.dlgtCloseAutoUpdateForm(this.ExchangeRatesViewModel_eventCloseAutoUpdateForm);
+                new Palladium.ViewModels.ControlPanel.ExchangeRatesViewModel.dlgtCloseAutoUpdateForm(this.ExchangeRatesViewModel_eventCloseAutoUpdateForm);
 
             // DataContext is set after the subscription but after InitializeComponent, so bindings
             // refresh once it is assigned.
@@ -41,7 +41,7 @@ namespace Palladium.Views.ControlPanel
             // Unsubscribing keeps the shared exchange rates view model from holding this closed
             // window.
             this._exchangeRatesViewModel.eventCloseAutoUpdateForm -=
-                new PPalladium.ViewModels.ControlPanel.ExchangeRatesViewModel.dlgtCloseAutoUpdateForm(this.ExchangeRatesViewModel_eventCloseAutoUpdateForm);
+                new Palladium.ViewModels.ControlPanel.ExchangeRatesViewModel.dlgtCloseAutoUpdateForm(this.ExchangeRatesViewModel_eventCloseAutoUpdateForm);
 
             base.OnClosing(e);
         }

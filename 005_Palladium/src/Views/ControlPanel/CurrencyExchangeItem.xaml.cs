@@ -1,6 +1,6 @@
 using System.Windows;
 
-using PPalladium.ViewModels.ControlPanel;
+using Palladium.ViewModels.ControlPanel;
 
 namespace Palladium.Views.ControlPanel
 {

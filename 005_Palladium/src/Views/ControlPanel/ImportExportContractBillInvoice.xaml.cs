@@ -10,7 +10,7 @@ namespace Palladium.Views.ControlPanel
     /// <summary>
     /// Interaction logic for ImportExportContractBillInvoice.xaml
     /// </summary>
-    public partial class ImportExportContractBillInvoice : ViewBase
+    public partial class ImportExportContractBillInvoice : Views.ViewBase
     {
         /// <summary>
         /// Holds the dialog from the most recent open event; an update or close event arriving

@@ -12,7 +12,7 @@ namespace Palladium.Views.ControlPanel
     /// <summary>
     /// Interaction logic for ImportOpeningBalances.xaml
     /// </summary>
-    public partial class ImportOpeningBalances : ViewBase
+    public partial class ImportOpeningBalances : Views.ViewBase
     {
         private OpeningBalancesViewModel _openingBalancesViewModel;
 

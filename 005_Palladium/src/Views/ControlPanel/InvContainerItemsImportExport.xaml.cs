@@ -6,7 +6,7 @@ using Palladium.CustomControls;
 using DevExpress.Xpf.Grid;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.Common.Enums;
-using NorreLio.Palladium.Common.Helpers;
+using Palladium.Common.Helpers;
 
 namespace Palladium.Views.ControlPanel
 {

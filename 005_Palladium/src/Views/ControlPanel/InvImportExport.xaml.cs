@@ -10,7 +10,7 @@ namespace Palladium.Views.ControlPanel
     /// <summary>
     /// Interaction logic for InvImportExport.xaml
     /// </summary>
-    public partial class InvImportExport : ViewBase
+    public partial class InvImportExport : Views.ViewBase
     {
         /// <summary>
         /// Null until the first open event; updates and the close signal assume an open event came

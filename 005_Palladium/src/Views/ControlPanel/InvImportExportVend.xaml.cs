@@ -8,7 +8,7 @@ namespace Palladium.Views.ControlPanel
     using Palladium.CustomControls;
     using Palladium.ViewModels.ControlPanel;
 
-    public partial class InvImportExportVend : ViewBase
+    public partial class InvImportExportVend : Views.ViewBase
     {        
         /// <summary>
         /// Null until the view model raises its open event; updates before that would dereference

@@ -10,7 +10,7 @@ namespace Palladium.Views.ControlPanel
     /// <summary>
     /// Interaction logic for InvLocImportExport.xaml
     /// </summary>
-    public partial class InvLocImportExport : ViewBase
+    public partial class InvLocImportExport : Views.ViewBase
     {
         /// <summary>
         /// Null until the first open event; the update handler assumes one has already been raised.

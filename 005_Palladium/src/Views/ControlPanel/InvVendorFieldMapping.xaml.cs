@@ -7,7 +7,7 @@ namespace Palladium.Views.ControlPanel
     /// <summary>
     /// Interaction logic for InvVendorFieldMapping.xaml
     /// </summary>
-    public partial class InvVendorFieldMapping : ViewBase
+    public partial class InvVendorFieldMapping : Views.ViewBase
     {
         /// <summary>
         /// The view model is shared with the screen that opened this window, not owned by it.

@@ -6,7 +6,6 @@ using DevExpress.XtraEditors.DXErrorProvider;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.Views.Common.CustomInteraction;
 using Application = System.Windows.Forms.Application;
 
 namespace Palladium.Views.ControlPanel

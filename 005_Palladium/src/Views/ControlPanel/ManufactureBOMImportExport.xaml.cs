@@ -10,7 +10,7 @@ namespace Palladium.Views.ControlPanel
     /// <summary>
     /// Interaction logic for ManufactureBOMImportExport.xaml
     /// </summary>
-    public partial class ManufactureBOMImportExport : ViewBase
+    public partial class ManufactureBOMImportExport : Views.ViewBase
     {
         /// <summary>
         /// Null until the first open event; update and close events assume it has been set.

@@ -1,7 +1,6 @@
 using System.Windows;
 using Palladium.CustomControls;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.Views.Common.CustomInteraction;
 
 namespace Palladium.Views.ControlPanel
 {

@@ -2,8 +2,6 @@ using System.ComponentModel;
 using System.Windows.Markup;
 using Palladium.CustomControls;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.Views.Common.CustomInteraction;
-using Palladium.Views.ExitDock;
 
 
 namespace Palladium.Views.ControlPanel

@@ -7,7 +7,6 @@ using Palladium.CustomControls;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.EntryDockViewModels;
 using Palladium.ViewModels.Reports;
-using Palladium.Views.Common.CustomInteraction;
 
 namespace Palladium.Views.ControlPanel
 {

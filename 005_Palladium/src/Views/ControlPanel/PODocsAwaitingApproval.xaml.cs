@@ -4,7 +4,6 @@ using System.Windows;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.EntryDockViewModels;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.Views.Common.CustomInteraction;
 
 namespace Palladium.Views.ControlPanel
 {

@@ -5,7 +5,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.Views.Common.CustomInteraction;
 using Keyboard = System.Windows.Input.Keyboard;
 
 namespace Palladium.Views.ControlPanel

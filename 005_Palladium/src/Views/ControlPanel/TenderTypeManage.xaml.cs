@@ -4,7 +4,7 @@ using Palladium.ViewModels.ControlPanel;
 using Palladium.Entities;
 using Palladium.Common.Enums;
 using Palladium.Views.ControlPanel.CompanySetup;
-using NorreLio.Palladium.Common.Settings.mEnums;
+using static NorreLio.Palladium.Common.Settings.mEnums;
 
 namespace Palladium.Views.ControlPanel
 {

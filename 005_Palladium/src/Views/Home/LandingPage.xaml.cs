@@ -24,16 +24,11 @@ namespace Palladium.Views.Home
     using Palladium.ViewModels.Mobile;
     using Palladium.ViewModels.PointOfSale;
     using Palladium.Views.AccountsReceivable;
-    using Palladium.Views.AccountsReceivableConsumer;
-    using Palladium.Views.CentralWarehouse;
     using Palladium.Views.ControlPanel;
-    using Palladium.Views.ControlPanel.Security;
-    using Palladium.Views.ControlPanel.SystemAdministrator;
     using Palladium.Views.CRM;
     using Palladium.Views.Dashboard;
     using Palladium.Views.Help;
     using Palladium.Views.PointOfSale;
-    using Palladium.Views.Reception;
     using Reporting;
     using System;
     using System.Collections.Generic;
@@ -51,7 +46,7 @@ namespace Palladium.Views.Home
     /// <summary>
     /// Interaction logic for LandingPage.xaml
     /// </summary>
-    public partial class LandingPage : ViewBase
+    public partial class LandingPage : Views.ViewBase
     {
         public event System.EventHandler EventNewCompany;
 

@@ -13,7 +13,6 @@ using Palladium.Entities;
 using System.ComponentModel;
 using Palladium.Views.ReportViewer;
 using DevExpress.Xpf.Bars;
-using Palladium.Views.Main;
 using Palladium.Common.Interfaces;
 
 namespace Palladium.Views.Warehouse

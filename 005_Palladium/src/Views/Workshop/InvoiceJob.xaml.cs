@@ -16,7 +16,6 @@ using DevExpress.Xpf.Editors.Settings;
 using Palladium.CustomControls;
 using Palladium.Entities.Report;
 using PallComLibTx.Businesslogic.Accounting;
-using Palladium.Views.Accounting;
 using DevExpress.Xpf.Dialogs;
 using Palladium.Common;
 using Palladium.CustomControls.Interface;

@@ -4,7 +4,6 @@ using Palladium.Common.Helpers;
 using Palladium.ViewModels.ReportViewer;
 using Palladium.ViewModels.Workshop;
 using Palladium.Views.ReportViewer;
-using Palladium.Views.Workshop.Dialog;
 using System;
 using System.Windows;
 

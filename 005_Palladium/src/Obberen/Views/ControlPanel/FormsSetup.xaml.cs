@@ -1,11 +1,11 @@
 using System;
 using System.Windows;
-using Obberen.Common.Enums;
+using Palladium.Common.Enums;
 using System.ComponentModel;
-using Obberen.Common.Helpers;
-using Obberen.ViewModels.ControlPanel;
+using Palladium.Common.Helpers;
+using Palladium.ViewModels.ControlPanel;
 
-namespace Obberen.Views.ControlPanel
+namespace Palladium.Views.ControlPanel
 {
     public partial class FormsSetup
     {
@@ -91,7 +91,7 @@ namespace Obberen.Views.ControlPanel
 
             // The presence of this per-user file marks the machine as a point-of-sale terminal.
             // The check also runs after a cancelled chooser.
-            var vTerminalFile = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Obberen\\TerminalSetup.xml";
+            var vTerminalFile = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\TerminalSetup.xml";
             if (System.IO.File.Exists(vTerminalFile))
             {
                 // Every item in tcFormSetup is cast to DXTabItem and dereferenced, so each item

@@ -1,8 +1,8 @@
 using System.ComponentModel;
 using System.Windows;
-using Obberen.ViewModels.ControlPanel;
+using Palladium.ViewModels.ControlPanel;
 
-namespace Obberen.Views.ControlPanel
+namespace Palladium.Views.ControlPanel
 {
     public partial class FormsSetupSet
     {

@@ -1,9 +1,9 @@
 using System.Linq;
 using System.ComponentModel;
-using Obberen.ViewModels;
-using Obberen.ViewModels.ControlPanel;
+using Palladium.ViewModels;
+using Palladium.ViewModels.ControlPanel;
 
-namespace Obberen.Views.ControlPanel
+namespace Palladium.Views.ControlPanel
 {
     public partial class JobTitles
     {

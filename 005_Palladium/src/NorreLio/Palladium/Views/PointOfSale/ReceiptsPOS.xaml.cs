@@ -10,22 +10,22 @@ using System.Windows;
 using System.Windows.Input;
 using DevExpress.Xpf.Core.ConditionalFormatting;
 using DevExpress.Xpf.Grid;
-using NorreLio.Palladium.Common.Enums;
-using NorreLio.Palladium.Common.Helpers;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Shared;
-using NorreLio.Palladium.CustomControls;
-using NorreLio.Palladium.CustomControls.Keyboard;
-using NorreLio.Palladium.Entities;
-using NorreLio.Palladium.ViewModels;
-using NorreLio.Palladium.ViewModels.AccountsReceivable;
-using NorreLio.Palladium.ViewModels.PointOfSale;
-using NorreLio.Palladium.ViewModels.HelperClasses;
-using NorreLio.Palladium.ViewModels.HelperClasses.CashGuardIntegration;
+using Palladium.Common.Shared;
+using Palladium.CustomControls;
+using Palladium.CustomControls.Keyboard;
+using Palladium.Entities;
+using Palladium.ViewModels;
+using Palladium.ViewModels.AccountsReceivable;
+using Palladium.ViewModels.PointOfSale;
+using Palladium.ViewModels.HelperClasses;
+using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
 
 #endregion
 
-namespace NorreLio.Palladium.Views.PointOfSale
+namespace Palladium.Views.PointOfSale
 {
 	/// <summary>
 	/// Interaction logic for ReceiptsPOS.xaml
@@ -34,8 +34,8 @@ namespace NorreLio.Palladium.Views.PointOfSale
 	{
 		#region Declaration
 
-		private readonly NorreLio.Palladium.ViewModels.AccountsReceivable.ReceiptsViewModel _receiptsViewModel;
-		private readonly NorreLio.Palladium.ViewModels.PointOfSale.POSReceiptsViewModel _posReceiptsViewModel;
+		private readonly Palladium.ViewModels.AccountsReceivable.ReceiptsViewModel _receiptsViewModel;
+		private readonly Palladium.ViewModels.PointOfSale.POSReceiptsViewModel _posReceiptsViewModel;
 		#endregion
 
 		#region init
@@ -182,7 +182,7 @@ namespace NorreLio.Palladium.Views.PointOfSale
 
         private void POSReceiptsViewModel_EventOpenBrowserARForm()
         {
-            var browserARForm = new NorreLio.Palladium.Views.AccountsReceivable.BrowserAR(_posReceiptsViewModel.browserARViewModel);
+            var browserARForm = new Palladium.Views.AccountsReceivable.BrowserAR(_posReceiptsViewModel.browserARViewModel);
             browserARForm.ShowDialog();
         }
 
@@ -200,7 +200,7 @@ namespace NorreLio.Palladium.Views.PointOfSale
 
         private Boolean POSReceiptsViewModel_EventOpenReceiptsPickerForm()
         {
-            var receiptsPickerPOS = new NorreLio.Palladium.Views.PointOfSale.ReceiptsPickerPOS(_posReceiptsViewModel);
+            var receiptsPickerPOS = new Palladium.Views.PointOfSale.ReceiptsPickerPOS(_posReceiptsViewModel);
 
             bool dialogResult = receiptsPickerPOS.ShowDialog() == true;
             if (dialogResult)
@@ -215,7 +215,7 @@ namespace NorreLio.Palladium.Views.PointOfSale
             string tempGuid)
         {
             var fileBrowserViewModel = new FileBrowserViewModel(transType, tempGuid, "");
-            var fileBrowser = new NorreLio.Palladium.Views.FileBrowser(fileBrowserViewModel);
+            var fileBrowser = new Palladium.Views.FileBrowser(fileBrowserViewModel);
             fileBrowser.ShowDialog();
             // Reads the attachment count only after the dialog closes, so it reflects any files
             // added or removed while browsing.
@@ -224,7 +224,7 @@ namespace NorreLio.Palladium.Views.PointOfSale
 
         private Boolean POSReceiptsViewModel_EventOpenCustomerPickerForm()
         {
-            var customerPicker = new NorreLio.Palladium.Views.CustomerPicker(_posReceiptsViewModel.customerPickViewModel);
+            var customerPicker = new Palladium.Views.CustomerPicker(_posReceiptsViewModel.customerPickViewModel);
 
             bool dialogResult = customerPicker.ShowDialog() == true;
             if (dialogResult)
@@ -237,7 +237,7 @@ namespace NorreLio.Palladium.Views.PointOfSale
 
         private bool _posReceiptsViewModel_EventOpenCreditRequestForm()
         {
-            var newSales = new NorreLio.Palladium.Views.AccountsReceivable.Sales(_posReceiptsViewModel.salesViewModel);
+            var newSales = new Palladium.Views.AccountsReceivable.Sales(_posReceiptsViewModel.salesViewModel);
 
             bool dialogResult = newSales.ShowDialog() == true;
             if (dialogResult)
@@ -250,12 +250,12 @@ namespace NorreLio.Palladium.Views.PointOfSale
 
         private void btnHomeClick_ItemClick(object sender, DevExpress.Xpf.Bars.ItemClickEventArgs e)
         {
-            NorreLio.Palladium.Common.Helpers.CommonFunctions.SetToHome(this);
+            Palladium.Common.Helpers.CommonFunctions.SetToHome(this);
         }
 
         private bool _posReceiptsViewModel_EventOpenTaxLinePickerForm()
         {
-            var taxLinePickerForm = new NorreLio.Palladium.Views.TaxLinePicker(_posReceiptsViewModel.taxLinePickerViewModel);
+            var taxLinePickerForm = new Palladium.Views.TaxLinePicker(_posReceiptsViewModel.taxLinePickerViewModel);
 
             bool dialogResult = taxLinePickerForm.ShowDialog() == true;
             if (dialogResult)
