@@ -25,7 +25,6 @@ namespace DevExpress.Xpf.Core
         public static System.Collections.Generic.IEnumerable<Theme> Themes => themes;
         public static Theme Office2013 { get; } = new Theme("Office2013");
         public static void RegisterTheme(Theme theme) { if (!themes.Contains(theme)) themes.Add(theme); }
-        public static Theme FindTheme(string name) => themes.Find(t => t.Name == name);
     }
 
     /// <summary>Clears UI automation peers kept by the controls; nothing is kept here.</summary>

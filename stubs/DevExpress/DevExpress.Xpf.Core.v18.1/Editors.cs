@@ -91,17 +91,9 @@ namespace DevExpress.Xpf.Editors
         public BaseEditStyleSettings StyleSettings { get; set; }
         public string DisplayText => editValue == null ? string.Empty : Convert.ToString(editValue, CultureInfo.CurrentCulture);
 
-        public bool DoValidate()
-        {
-            var args = new ValidationEventArgs(editValue, CultureInfo.CurrentCulture);
-            Validate?.Invoke(this, args);
-            HasValidationError = !args.IsValid;
-            return args.IsValid;
-        }
 
         public void SelectAll() { }
         public void Clear() => EditValue = null;
-        public void ClearError() { HasValidationError = false; ValidationError = null; }
 
         public event EditValueChangedEventHandler EditValueChanged;
         public event EditValueChangingEventHandler EditValueChanging;
@@ -178,7 +170,6 @@ namespace DevExpress.Xpf.Editors
         public double PopupHeight { get; set; }
         public double PopupMaxHeight { get; set; }
         public DataTemplate PopupContentTemplate { get; set; }
-        public void ShowPopup() => IsPopupOpen = true;
         public void ClosePopup() => IsPopupOpen = false;
         public void ClosePopup(PopupCloseMode closeMode) => IsPopupOpen = false;
 
@@ -241,8 +232,6 @@ namespace DevExpress.Xpf.Editors
         }
 
         public void SelectAllItems() { SelectedItems.Clear(); foreach (var i in Source) SelectedItems.Add(i); }
-        public void UnselectAllItems() => SelectedItems.Clear();
-        public object GetDisplayValue(object editValue) => editValue;
 
         public event RoutedEventHandler SelectedIndexChanged;
     }

@@ -520,7 +520,6 @@ namespace DevExpress.Charts.Designer
     {
         public ChartDesigner(DevExpress.Xpf.Charts.ChartControl chart) { Chart = chart; }
         public DevExpress.Xpf.Charts.ChartControl Chart { get; }
-        public void Show() { }
         public void Show(System.Windows.Window owner) { }
     }
 }

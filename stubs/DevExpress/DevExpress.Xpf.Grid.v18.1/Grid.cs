@@ -252,12 +252,8 @@ namespace DevExpress.Xpf.Grid
         }
 
         public int VisibleRowCount => Rows.Count;
-        public bool IsValidRowHandle(int rowHandle) => rowHandle >= 0 && rowHandle < Rows.Count;
+        internal bool IsValidRowHandle(int rowHandle) => rowHandle >= 0 && rowHandle < Rows.Count;
         public object GetRow(int rowHandle) => IsValidRowHandle(rowHandle) ? Rows[rowHandle] : null;
-        public int GetRowHandleByListIndex(int listIndex) => listIndex;
-        public int GetListIndexByRowHandle(int rowHandle) => rowHandle;
-        public int GetRowVisibleIndexByHandle(int rowHandle) => rowHandle;
-        public int GetRowHandleByVisibleIndex(int visibleIndex) => visibleIndex;
         public int FindRowByValue(string fieldName, object value)
         {
             for (int i = 0; i < Rows.Count; i++) if (Equals(GetCellValue(i, fieldName), value)) return i;
@@ -277,8 +273,6 @@ namespace DevExpress.Xpf.Grid
         }
 
         public object GetCellValue(int rowHandle, ColumnBase column) => GetCellValue(rowHandle, column?.FieldName);
-        public string GetCellDisplayText(int rowHandle, string fieldName) => Convert.ToString(GetCellValue(rowHandle, fieldName));
-        public string GetCellDisplayText(int rowHandle, ColumnBase column) => GetCellDisplayText(rowHandle, column?.FieldName);
 
         public void SetCellValue(int rowHandle, string fieldName, object value)
         {
@@ -303,12 +297,9 @@ namespace DevExpress.Xpf.Grid
         }
 
         public void SelectItem(int rowHandle) { var r = GetRow(rowHandle); if (r != null && !SelectedItems.Contains(r)) SelectedItems.Add(r); }
-        public void UnselectItem(int rowHandle) { var r = GetRow(rowHandle); if (r != null) SelectedItems.Remove(r); }
         public void SelectAll() { SelectedItems.Clear(); foreach (var r in Rows) SelectedItems.Add(r); }
         public void UnselectAll() => SelectedItems.Clear();
         public void SelectRange(int startRowHandle, int endRowHandle) { for (int i = startRowHandle; i <= endRowHandle; i++) SelectItem(i); }
-        public void BeginSelection() { }
-        public void EndSelection() { }
 
         public void RefreshData() { }
         public void RefreshRow(int rowHandle) { }
@@ -317,7 +308,6 @@ namespace DevExpress.Xpf.Grid
         public void BeginInit() { }
         public void EndInit() { }
         public void PopulateColumns() { }
-        public void ClearSorting() { foreach (var c in Columns) c.SortOrder = ColumnSortOrder.None; }
         public void SortBy(ColumnBase column, ColumnSortOrder order) => column.SortOrder = order;
         public void SortBy(ColumnBase column) => column.SortOrder = ColumnSortOrder.Ascending;
 
@@ -385,7 +375,6 @@ namespace DevExpress.Xpf.Grid
         public void ClearGrouping() { foreach (var c in Columns) c.GroupIndex = -1; }
         public void ExpandAllGroups() { }
         public void CollapseAllGroups() { }
-        public bool IsGroupRowHandle(int rowHandle) => rowHandle < 0 && rowHandle != InvalidRowHandle;
 
         public event CustomColumnDisplayTextEventHandler CustomColumnDisplayText;
         public event CustomGroupDisplayTextEventHandler CustomGroupDisplayText;

@@ -70,7 +70,6 @@ namespace DevExpress.Xpf.Grid
         public void CancelRowEdit() => ActiveEditor = null;
         public void CloseEditor() => ActiveEditor = null;
         public void ShowEditor() { }
-        public void HideEditor() => ActiveEditor = null;
         public void PostEditor() { }
         public void MoveNextRow() => FocusedRowHandle++;
         public void MoveNextCell() { }
@@ -87,24 +86,17 @@ namespace DevExpress.Xpf.Grid
         public string SearchPanelFindFilterColumns { get; set; }
         public bool IsGroupPanelMenuEnabled { get; set; } = true;
         public bool IsFailedRowErrorShown { get; set; }
-        public void MovePrevRow() => FocusedRowHandle--;
-        public void MoveFirstRow() => FocusedRowHandle = 0;
         public void MoveLastRow() => FocusedRowHandle = (DataControl?.VisibleRowCount ?? 0) - 1;
         public void ScrollIntoView(int rowHandle) { }
         public void BestFitColumns() { }
-        public void ShowColumnChooser() { }
-        public void HideColumnChooser() => HiddenColumnChooser?.Invoke(this, new RoutedEventArgs());
         public void ExportToXls(string path) { }
         public void ExportToXls(string path, DevExpress.XtraPrinting.XlsExportOptions options) { }
         public void ExportToXlsx(string path) { }
         public void ExportToXlsx(string path, DevExpress.XtraPrinting.XlsxExportOptions options) { }
-        public void ExportToCsv(string path) { }
         public void ExportToPdf(string path) { }
         public void Print() { }
         public void ShowPrintPreview(Window owner) { }
         public FrameworkElement GetRowElementByMouseEventArgs(MouseEventArgs e) => null;
-        public FrameworkElement GetRowElementByRowHandle(int rowHandle) => null;
-        public int GetRowHandleByMouseEventArgs(MouseEventArgs e) => DataControlBase.InvalidRowHandle;
 
         public event RoutedEventHandler HiddenColumnChooser;
         public event FocusedRowChangedEventHandler FocusedRowChanged;
@@ -159,7 +151,6 @@ namespace DevExpress.Xpf.Grid
             else if (item != null && DataControl.ItemsSource is System.Collections.IList list && !list.IsReadOnly && !list.IsFixedSize) list.Remove(item);
         }
         public void SelectCell(int rowHandle, GridColumn column) { }
-        public void UnselectCell(int rowHandle, GridColumn column) { }
 
         public event CustomCellAppearanceEventHandler CustomCellAppearance;
     }
@@ -169,8 +160,6 @@ namespace DevExpress.Xpf.Grid
         public string KeyFieldName { get; set; }
         public string ParentFieldName { get; set; }
         public bool AutoWidth { get; set; }
-        public void ExpandAllNodes() { }
-        public void CollapseAllNodes() { }
     }
 
     public class SelectionView : TableView { }

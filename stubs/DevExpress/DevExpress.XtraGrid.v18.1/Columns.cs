@@ -105,8 +105,8 @@ namespace DevExpress.XtraGrid.Columns
         public GridColumn this[string name] =>
             this.FirstOrDefault(c => c.Name == name) ?? this.FirstOrDefault(c => c.FieldName == name);
 
-        public GridColumn ColumnByFieldName(string fieldName) => this.FirstOrDefault(c => c.FieldName == fieldName);
-        public GridColumn ColumnByName(string name) => this.FirstOrDefault(c => c.Name == name);
+        internal GridColumn ColumnByFieldName(string fieldName) => this.FirstOrDefault(c => c.FieldName == fieldName);
+        internal GridColumn ColumnByName(string name) => this.FirstOrDefault(c => c.Name == name);
 
         public GridColumn Add() { var c = new GridColumn(); Add(c); return c; }
 
@@ -123,13 +123,6 @@ namespace DevExpress.XtraGrid.Columns
             return c;
         }
 
-        public GridColumn AddVisible(string fieldName, string caption = null)
-        {
-            var c = AddField(fieldName);
-            if (caption != null) c.Caption = caption;
-            c.Visible = true;
-            return c;
-        }
 
         public void AddRange(GridColumn[] columns) { foreach (var c in columns) Add(c); }
         public int IndexOf(GridColumn column) => List.IndexOf(column);

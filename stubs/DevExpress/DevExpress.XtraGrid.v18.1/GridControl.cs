@@ -84,7 +84,6 @@ namespace DevExpress.XtraGrid
             }
         }
 
-        public BaseView FocusedView { get => mainView; set => MainView = value; }
         public BaseView DefaultView => mainView;
 
         public object DataSource
@@ -114,8 +113,6 @@ namespace DevExpress.XtraGrid
             return null;
         }
 
-        public void RefreshDataSource() => mainView?.RefreshData();
-        public void ForceInitialize() { }
         public void BeginUpdate() => Table.SuspendLayout();
         public void EndUpdate() { Table.ResumeLayout(); Table.Invalidate(); }
 

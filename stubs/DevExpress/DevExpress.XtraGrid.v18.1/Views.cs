@@ -185,7 +185,7 @@ namespace DevExpress.XtraGrid.Views.Base
             ApplyFilter();
         }
 
-        public void PopulateColumns()
+        void PopulateColumns()
         {
             var props = GetItemProperties();
             if (props == null) return;
@@ -318,14 +318,12 @@ namespace DevExpress.XtraGrid.Views.Base
         // ---- rows and cells ----------------------------------------------------------------
 
         public int RowCount => Table?.Rows.Count ?? 0;
-        public int DataRowCount => RowCount;
 
-        public bool IsValidRowHandle(int rowHandle) => rowHandle >= 0 && rowHandle < RowCount;
+        bool IsValidRowHandle(int rowHandle) => rowHandle >= 0 && rowHandle < RowCount;
 
         public object GetRow(int rowHandle) => IsValidRowHandle(rowHandle) ? Table.Rows[rowHandle].DataBoundItem : null;
 
         public DataRow GetDataRow(int rowHandle) => (GetRow(rowHandle) as DataRowView)?.Row;
-        public DataRow GetFocusedDataRow() => GetDataRow(FocusedRowHandle);
         public object GetFocusedRow() => GetRow(FocusedRowHandle);
 
         public object GetRowCellValue(int rowHandle, string fieldName)
@@ -339,9 +337,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public object GetRowCellValue(int rowHandle, GridColumn column) => column == null ? null : GetRowCellValue(rowHandle, column.FieldName);
         public object GetFocusedRowCellValue(string fieldName) => GetRowCellValue(FocusedRowHandle, fieldName);
         public object GetFocusedRowCellValue(GridColumn column) => GetRowCellValue(FocusedRowHandle, column);
-
-        public string GetRowCellDisplayText(int rowHandle, GridColumn column) =>
-            column == null ? string.Empty : column.DisplayFormat.GetDisplayText(GetRowCellValue(rowHandle, column));
 
         public void SetRowCellValue(int rowHandle, string fieldName, object value)
         {
@@ -391,7 +386,6 @@ namespace DevExpress.XtraGrid.Views.Base
 
         public void SelectRow(int rowHandle) { if (IsValidRowHandle(rowHandle)) Table.Rows[rowHandle].Selected = true; }
         public void UnselectRow(int rowHandle) { if (IsValidRowHandle(rowHandle)) Table.Rows[rowHandle].Selected = false; }
-        public void ClearSelection() => Table?.ClearSelection();
         public void SelectAll() => Table?.SelectAll();
 
         public void DeleteRow(int rowHandle)
