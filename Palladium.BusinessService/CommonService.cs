@@ -100,8 +100,8 @@ namespace Palladium.BusinessService
         /// <summary>The discount lines of the matrix type in force on the date.</summary>
         public IEnumerable<TradeDiscountsEntity> GetTradeDiscounts(string matrixType, DateTime transactionDate)
         {
-            return Query<TradeDiscountsEntity>("SELECT tblTradeDiscMatrixTypesDT.intType, tblTradeDiscMatrixTypesDT.decValueFrom AS ValueFrom, tblTradeDiscMatrixTypesDT.decValueTo AS ValueTo, tblTradeDiscMatrixTypesDT.decDiscPerc, tblTradeDiscMatrixTypesDT.strPartNumber " +
-                "FROM tblTradeDiscMatrixTypesDT INNER JOIN tblTradeDiscMatrixTypes ON tblTradeDiscMatrixTypes.uidMatrixID = tblTradeDiscMatrixTypesDT.uidMatrixID " +
+            return Query<TradeDiscountsEntity>("SELECT tblTradeDiscMatrixTypesDT.intType, tblTradeDiscMatrixTypesDT.decValueFrom AS ValueFrom, tblTradeDiscMatrixTypesDT.decValueTo AS ValueTo, tblTradeDiscMatrixTypesDT.decDiscPerc, tblTradeDiscMatrixTypesDT.strPartNumber, ISNULL(tblTradeDiscMatrix.bitApplyDisc, 0) AS ApplyDisc " +
+                "FROM tblTradeDiscMatrixTypesDT INNER JOIN tblTradeDiscMatrixTypes ON tblTradeDiscMatrixTypes.uidMatrixID = tblTradeDiscMatrixTypesDT.uidMatrixID LEFT JOIN tblTradeDiscMatrix ON tblTradeDiscMatrix.strMatrixType = tblTradeDiscMatrixTypes.strMatrixType " +
                 "WHERE tblTradeDiscMatrixTypes.strMatrixType = @SQstrMatrixType AND tblTradeDiscMatrixTypes.bitInactive = 0 AND (@SQTranDate BETWEEN tblTradeDiscMatrixTypes.dteStartDate AND tblTradeDiscMatrixTypes.dteFinishDate) ORDER BY tblTradeDiscMatrixTypesDT.intLineNo",
                 new { SQstrMatrixType = matrixType, SQTranDate = transactionDate });
         }

@@ -44,9 +44,8 @@ namespace Palladium.BusinessService.Warehouse
                     db.Insert(Table, row);
                 else
                 {
-                    db.Execute("UPDATE " + Table + "F SET " + Code + " = @SQCode WHERE " + Code + " = @SQOld", new { SQCode = code, SQOld = oldCode });
-                    db.Execute("DELETE FROM " + Table + " WHERE " + Code + " = @SQOld", new { SQOld = oldCode });
-                    db.Insert(Table, row);
+                    db.Execute("UPDATE " + Table + " SET " + Code + " = @SQCode WHERE " + Code + " = @SQOld", new { SQCode = code, SQOld = oldCode });
+                    db.Upsert(Table, Code, row);
                 }
                 db.Execute("DELETE FROM " + Table + "F WHERE " + Code + " = @SQCode", new { SQCode = code });
                 foreach (var file in files)
