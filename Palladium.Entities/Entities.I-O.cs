@@ -2861,8 +2861,8 @@ namespace Palladium.Entities
 
     public partial class MSysVariablesEntity : BaseEntity
     {
-        private bool _pL_POSTouchscreen;
-        public bool PL_POSTouchscreen { get => _pL_POSTouchscreen; set => Set(ref _pL_POSTouchscreen, value); }
+        /// <summary>Set when the POS dashboard loads its options; the POS views show their on-screen keyboard when it is on.</summary>
+        public static bool PL_POSTouchscreen { get; set; }
     }
 
     public partial class ManJobEntity : BaseEntity

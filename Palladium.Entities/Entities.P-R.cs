@@ -1146,10 +1146,4 @@ namespace Palladium.Entities
         private long _iD;
         public long ID { get => _iD; set => Set(ref _iD, value); }
     }
-
-    public partial class RowAllowEventArgs : BaseEntity
-    {
-        private int _rowHandle;
-        public int RowHandle { get => _rowHandle; set => Set(ref _rowHandle, value); }
-    }
 }

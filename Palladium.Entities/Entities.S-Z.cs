@@ -837,8 +837,8 @@ namespace Palladium.Entities
         public bool IsCreditNoteEnabled { get => _isCreditNoteEnabled; set => Set(ref _isCreditNoteEnabled, value); }
         private bool _isCreditNoteReasonVisible;
         public bool IsCreditNoteReasonVisible { get => _isCreditNoteReasonVisible; set => Set(ref _isCreditNoteReasonVisible, value); }
-        private string _receiptsHelper;
-        public string ReceiptsHelper { get => _receiptsHelper; set => Set(ref _receiptsHelper, value); }
+        private ReceiptsHelper _receiptsHelper;
+        public ReceiptsHelper ReceiptsHelper { get => _receiptsHelper; set => Set(ref _receiptsHelper, value); }
         private bool _pL_VoucherIntegrationDisabled;
         public bool PL_VoucherIntegrationDisabled { get => _pL_VoucherIntegrationDisabled; set => Set(ref _pL_VoucherIntegrationDisabled, value); }
         private string _gLHelper;
@@ -941,8 +941,8 @@ namespace Palladium.Entities
         public string VATNoText { get => _vATNoText; set => Set(ref _vATNoText, value); }
         private decimal _paymentAccount;
         public decimal PaymentAccount { get => _paymentAccount; set => Set(ref _paymentAccount, value); }
-        private string _fEFTPaymentList;
-        public string FEFTPaymentList { get => _fEFTPaymentList; set => Set(ref _fEFTPaymentList, value); }
+        private List<FEFTPaymentEntity> _fEFTPaymentList;
+        public List<FEFTPaymentEntity> FEFTPaymentList { get => _fEFTPaymentList; set => Set(ref _fEFTPaymentList, value); }
         private bool _isPODRequired;
         public bool IsPODRequired { get => _isPODRequired; set => Set(ref _isPODRequired, value); }
         private string _pODGuid;
@@ -1013,8 +1013,8 @@ namespace Palladium.Entities
         public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
         private Guid _orderDocGUID;
         public Guid OrderDocGUID { get => _orderDocGUID; set => Set(ref _orderDocGUID, value); }
-        private string _receiptsHelpers;
-        public string ReceiptsHelpers { get => _receiptsHelpers; set => Set(ref _receiptsHelpers, value); }
+        private List<ReceiptsHelper> _receiptsHelpers;
+        public List<ReceiptsHelper> ReceiptsHelpers { get => _receiptsHelpers; set => Set(ref _receiptsHelpers, value); }
         private string _cNReason;
         public string CNReason { get => _cNReason; set => Set(ref _cNReason, value); }
         private string _autoInv;
@@ -1503,6 +1503,17 @@ namespace Palladium.Entities
         public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
         private string _gLNumber;
         public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
+    }
+
+    /// <summary>The choice a report filter offers: all items, the selected ones, or a search.</summary>
+    public partial class SelectionControlEntity : BaseEntity
+    {
+        private bool _isAll;
+        public bool IsAll { get => _isAll; set => Set(ref _isAll, value); }
+        private bool _isSelected;
+        public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
+        private bool _isSearch;
+        public bool IsSearch { get => _isSearch; set => Set(ref _isSearch, value); }
     }
 
     public partial class SelectionControlItemsEntity : BaseEntity
@@ -2165,12 +2176,6 @@ namespace Palladium.Entities
         public decimal Rate { get => _rate; set => Set(ref _rate, value); }
         private bool _isIncluded;
         public bool IsIncluded { get => _isIncluded; set => Set(ref _isIncluded, value); }
-    }
-
-    public partial class TenderTypeGridData : BaseEntity
-    {
-        private string _focusedColumn;
-        public string FocusedColumn { get => _focusedColumn; set => Set(ref _focusedColumn, value); }
     }
 
     public partial class TenderTypesEntity : BaseEntity
@@ -3723,214 +3728,6 @@ namespace Palladium.Entities
         public string SupplCode { get => _supplCode; set => Set(ref _supplCode, value); }
     }
 
-    public partial class ViewModelBase : BaseEntity
-    {
-        private string _raisePropertyChanged;
-        public string RaisePropertyChanged { get => _raisePropertyChanged; set => Set(ref _raisePropertyChanged, value); }
-        private string _shippingLocationViewModelObj;
-        public string ShippingLocationViewModelObj { get => _shippingLocationViewModelObj; set => Set(ref _shippingLocationViewModelObj, value); }
-        private ObservableCollection<CustomersTEntity> _custTargetsEntities;
-        public ObservableCollection<CustomersTEntity> CustTargetsEntities { get => _custTargetsEntities; set => Set(ref _custTargetsEntities, value); }
-        private string _taxDefPickerViewModelObj;
-        public string TaxDefPickerViewModelObj { get => _taxDefPickerViewModelObj; set => Set(ref _taxDefPickerViewModelObj, value); }
-        private string _pickInventoryItem;
-        public string PickInventoryItem { get => _pickInventoryItem; set => Set(ref _pickInventoryItem, value); }
-        private List<string> _customerChildrens;
-        public List<string> CustomerChildrens { get => _customerChildrens; set => Set(ref _customerChildrens, value); }
-        private string _centerPickerViewModelObj;
-        public string CenterPickerViewModelObj { get => _centerPickerViewModelObj; set => Set(ref _centerPickerViewModelObj, value); }
-        private string _gridAfterEdit;
-        public string GridAfterEdit { get => _gridAfterEdit; set => Set(ref _gridAfterEdit, value); }
-        private ObservableCollection<TaxCodeEntity> _allTaxCodes;
-        public ObservableCollection<TaxCodeEntity> AllTaxCodes { get => _allTaxCodes; set => Set(ref _allTaxCodes, value); }
-        private ObservableCollection<DepartmentEntity> _allDepartments;
-        public ObservableCollection<DepartmentEntity> AllDepartments { get => _allDepartments; set => Set(ref _allDepartments, value); }
-        private ObservableCollection<ValueBasedEntity> _allValueBasedData;
-        public ObservableCollection<ValueBasedEntity> AllValueBasedData { get => _allValueBasedData; set => Set(ref _allValueBasedData, value); }
-        private ObservableCollection<TenderTypesEntity> _tenderTypes;
-        public ObservableCollection<TenderTypesEntity> TenderTypes { get => _tenderTypes; set => Set(ref _tenderTypes, value); }
-        private ObservableCollection<CountryEntity> _allCountries;
-        public ObservableCollection<CountryEntity> AllCountries { get => _allCountries; set => Set(ref _allCountries, value); }
-        private ObservableCollection<FormDocsEntity> _invDocFormCombo;
-        public ObservableCollection<FormDocsEntity> InvDocFormCombo { get => _invDocFormCombo; set => Set(ref _invDocFormCombo, value); }
-        private ObservableCollection<FormDocsEntity> _ordDocFormCombo;
-        public ObservableCollection<FormDocsEntity> OrdDocFormCombo { get => _ordDocFormCombo; set => Set(ref _ordDocFormCombo, value); }
-        private string _linkedCustomerViewModelObj;
-        public string LinkedCustomerViewModelObj { get => _linkedCustomerViewModelObj; set => Set(ref _linkedCustomerViewModelObj, value); }
-        private ObservableCollection<UtilitySalesPersonEntity> _allSalesPersons;
-        public ObservableCollection<UtilitySalesPersonEntity> AllSalesPersons { get => _allSalesPersons; set => Set(ref _allSalesPersons, value); }
-        private bool _loadingForm;
-        public bool LoadingForm { get => _loadingForm; set => Set(ref _loadingForm, value); }
-        private string _selectedCountryCombo;
-        public string SelectedCountryCombo { get => _selectedCountryCombo; set => Set(ref _selectedCountryCombo, value); }
-        private ObservableCollection<TermEntity> _allTerms;
-        public ObservableCollection<TermEntity> AllTerms { get => _allTerms; set => Set(ref _allTerms, value); }
-        private string _deliveryMethodsCombo;
-        public string DeliveryMethodsCombo { get => _deliveryMethodsCombo; set => Set(ref _deliveryMethodsCombo, value); }
-        private Guid _centerID;
-        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
-        private string __customerDB;
-        public string _customerDB { get => __customerDB; set => Set(ref __customerDB, value); }
-        private string __commonAccessDB;
-        public string _commonAccessDB { get => __commonAccessDB; set => Set(ref __commonAccessDB, value); }
-        private ObservableCollection<TradeDiscountMatrixEntity> _allTradeDiscountMatrix;
-        public ObservableCollection<TradeDiscountMatrixEntity> AllTradeDiscountMatrix { get => _allTradeDiscountMatrix; set => Set(ref _allTradeDiscountMatrix, value); }
-        private bool _isEditShippingLocation;
-        public bool IsEditShippingLocation { get => _isEditShippingLocation; set => Set(ref _isEditShippingLocation, value); }
-        private string _eventContractServiceApprovalWindow;
-        public string EventContractServiceApprovalWindow { get => _eventContractServiceApprovalWindow; set => Set(ref _eventContractServiceApprovalWindow, value); }
-        private string _customerAdvanceSearchPickerViewModelObj;
-        public string CustomerAdvanceSearchPickerViewModelObj { get => _customerAdvanceSearchPickerViewModelObj; set => Set(ref _customerAdvanceSearchPickerViewModelObj, value); }
-        private bool __isGridEntered;
-        public bool _isGridEntered { get => __isGridEntered; set => Set(ref __isGridEntered, value); }
-        private string __adjustadjacent;
-        public string _adjustadjacent { get => __adjustadjacent; set => Set(ref __adjustadjacent, value); }
-        private ObservableCollection<UtilityCustomerCatEntity> _custCategories;
-        public ObservableCollection<UtilityCustomerCatEntity> CustCategories { get => _custCategories; set => Set(ref _custCategories, value); }
-        private ObservableCollection<CurrencyEntity> _allCurrency;
-        public ObservableCollection<CurrencyEntity> AllCurrency { get => _allCurrency; set => Set(ref _allCurrency, value); }
-        private string _formDocSetsObj;
-        public string FormDocSetsObj { get => _formDocSetsObj; set => Set(ref _formDocSetsObj, value); }
-        private string __browserARDB;
-        public string _browserARDB { get => __browserARDB; set => Set(ref __browserARDB, value); }
-        private string _loadDocument;
-        public string LoadDocument { get => _loadDocument; set => Set(ref _loadDocument, value); }
-        private string _setVATNumber;
-        public string SetVATNumber { get => _setVATNumber; set => Set(ref _setVATNumber, value); }
-        private bool __isManualReduxEdit;
-        public bool _isManualReduxEdit { get => __isManualReduxEdit; set => Set(ref __isManualReduxEdit, value); }
-        private bool _used;
-        public bool Used { get => _used; set => Set(ref _used, value); }
-        private ObservableCollection<CustomerEntity> _customerGridData;
-        public ObservableCollection<CustomerEntity> CustomerGridData { get => _customerGridData; set => Set(ref _customerGridData, value); }
-        private bool _isDeleteRowEnabled;
-        public bool IsDeleteRowEnabled { get => _isDeleteRowEnabled; set => Set(ref _isDeleteRowEnabled, value); }
-        private string _clearForm;
-        public string ClearForm { get => _clearForm; set => Set(ref _clearForm, value); }
-        private string _customerContactViewModelObj;
-        public string CustomerContactViewModelObj { get => _customerContactViewModelObj; set => Set(ref _customerContactViewModelObj, value); }
-        private string _customerOpenFileDialog;
-        public string CustomerOpenFileDialog { get => _customerOpenFileDialog; set => Set(ref _customerOpenFileDialog, value); }
-        private string _openImageViewer;
-        public string openImageViewer { get => _openImageViewer; set => Set(ref _openImageViewer, value); }
-        private string _eventOpenWorkshopInventoryItemPicker;
-        public string EventOpenWorkshopInventoryItemPicker { get => _eventOpenWorkshopInventoryItemPicker; set => Set(ref _eventOpenWorkshopInventoryItemPicker, value); }
-        private bool _isExactMatch;
-        public bool IsExactMatch { get => _isExactMatch; set => Set(ref _isExactMatch, value); }
-        private string _changeGridData;
-        public string ChangeGridData { get => _changeGridData; set => Set(ref _changeGridData, value); }
-        private string _removeGridRow;
-        public string RemoveGridRow { get => _removeGridRow; set => Set(ref _removeGridRow, value); }
-        private decimal _buyoutCost;
-        public decimal BuyoutCost { get => _buyoutCost; set => Set(ref _buyoutCost, value); }
-        private bool _hasCalledBuyoutForm;
-        public bool hasCalledBuyoutForm { get => _hasCalledBuyoutForm; set => Set(ref _hasCalledBuyoutForm, value); }
-        private bool _isSalesTotals;
-        public bool IsSalesTotals { get => _isSalesTotals; set => Set(ref _isSalesTotals, value); }
-        private bool _isAuditCount;
-        public bool IsAuditCount { get => _isAuditCount; set => Set(ref _isAuditCount, value); }
-        private string __companyOptionsDB;
-        public string _companyOptionsDB { get => __companyOptionsDB; set => Set(ref __companyOptionsDB, value); }
-        private string __importPastelConvWizardDB;
-        public string _importPastelConvWizardDB { get => __importPastelConvWizardDB; set => Set(ref __importPastelConvWizardDB, value); }
-        private ObservableCollection<string> _cODTermNames;
-        public ObservableCollection<string> CODTermNames { get => _cODTermNames; set => Set(ref _cODTermNames, value); }
-        private ObservableCollection<string> _accountTendorTypes;
-        public ObservableCollection<string> AccountTendorTypes { get => _accountTendorTypes; set => Set(ref _accountTendorTypes, value); }
-        private string __errorMessage;
-        public string _errorMessage { get => __errorMessage; set => Set(ref __errorMessage, value); }
-        private decimal _getInvUnitPrice;
-        public decimal GetInvUnitPrice { get => _getInvUnitPrice; set => Set(ref _getInvUnitPrice, value); }
-        private string _refreshDataAfterInvItemIDChangedOp;
-        public string RefreshDataAfterInvItemIDChangedOp { get => _refreshDataAfterInvItemIDChangedOp; set => Set(ref _refreshDataAfterInvItemIDChangedOp, value); }
-        private string _setGCAddSerialDemoListWithRowAsync;
-        public string SetGCAddSerialDemoListWithRowAsync { get => _setGCAddSerialDemoListWithRowAsync; set => Set(ref _setGCAddSerialDemoListWithRowAsync, value); }
-        private string _saveProgressBarVisibility;
-        public string SaveProgressBarVisibility { get => _saveProgressBarVisibility; set => Set(ref _saveProgressBarVisibility, value); }
-        private bool _isFormLoading;
-        public bool isFormLoading { get => _isFormLoading; set => Set(ref _isFormLoading, value); }
-        private bool _isAddRowEnabled;
-        public bool IsAddRowEnabled { get => _isAddRowEnabled; set => Set(ref _isAddRowEnabled, value); }
-        private bool _isCopySearchRowEnabled;
-        public bool IsCopySearchRowEnabled { get => _isCopySearchRowEnabled; set => Set(ref _isCopySearchRowEnabled, value); }
-        private string _blankRowForFieldTypeDetails;
-        public string BlankRowForFieldTypeDetails { get => _blankRowForFieldTypeDetails; set => Set(ref _blankRowForFieldTypeDetails, value); }
-        private string _getService;
-        public string GetService { get => _getService; set => Set(ref _getService, value); }
-        private string _getAllBinItems;
-        public string GetAllBinItems { get => _getAllBinItems; set => Set(ref _getAllBinItems, value); }
-        private string _saveCustomerEnquiryDayAndTimeInformation;
-        public string SaveCustomerEnquiryDayAndTimeInformation { get => _saveCustomerEnquiryDayAndTimeInformation; set => Set(ref _saveCustomerEnquiryDayAndTimeInformation, value); }
-        private string _downloadAndStoreInventoryImage;
-        public string DownloadAndStoreInventoryImage { get => _downloadAndStoreInventoryImage; set => Set(ref _downloadAndStoreInventoryImage, value); }
-        private string _populateResultsToGrid;
-        public string PopulateResultsToGrid { get => _populateResultsToGrid; set => Set(ref _populateResultsToGrid, value); }
-        private string _cellValueChanged;
-        public string CellValueChanged { get => _cellValueChanged; set => Set(ref _cellValueChanged, value); }
-        private bool _allowSerialLotRowChange;
-        public bool AllowSerialLotRowChange { get => _allowSerialLotRowChange; set => Set(ref _allowSerialLotRowChange, value); }
-        private string _fileRecord;
-        public string FileRecord { get => _fileRecord; set => Set(ref _fileRecord, value); }
-        private string _loadDAForConversion;
-        public string LoadDAForConversion { get => _loadDAForConversion; set => Set(ref _loadDAForConversion, value); }
-        private string _loadMultipleDAsForConversion;
-        public string LoadMultipleDAsForConversion { get => _loadMultipleDAsForConversion; set => Set(ref _loadMultipleDAsForConversion, value); }
-        private bool __isMatrixAuthenticationRequired;
-        public bool _isMatrixAuthenticationRequired { get => __isMatrixAuthenticationRequired; set => Set(ref __isMatrixAuthenticationRequired, value); }
-        private bool _isAllocateSOitems;
-        public bool IsAllocateSOitems { get => _isAllocateSOitems; set => Set(ref _isAllocateSOitems, value); }
-        private bool __isRecordFromDB;
-        public bool _isRecordFromDB { get => __isRecordFromDB; set => Set(ref __isRecordFromDB, value); }
-        private decimal __isCanEditPrice;
-        public decimal _isCanEditPrice { get => __isCanEditPrice; set => Set(ref __isCanEditPrice, value); }
-        private bool __isContractLoaded;
-        public bool _isContractLoaded { get => __isContractLoaded; set => Set(ref __isContractLoaded, value); }
-        private bool _isTaxManualChanged;
-        public bool IsTaxManualChanged { get => _isTaxManualChanged; set => Set(ref _isTaxManualChanged, value); }
-        private string __lineDiscountPass;
-        public string _lineDiscountPass { get => __lineDiscountPass; set => Set(ref __lineDiscountPass, value); }
-        private string _fXRateType;
-        public string FXRateType { get => _fXRateType; set => Set(ref _fXRateType, value); }
-        private bool __lineDiscOveride;
-        public bool _lineDiscOveride { get => __lineDiscOveride; set => Set(ref __lineDiscOveride, value); }
-        private decimal __manualTax;
-        public decimal _manualTax { get => __manualTax; set => Set(ref __manualTax, value); }
-        private string _retrieveCustomerLocation;
-        public string RetrieveCustomerLocation { get => _retrieveCustomerLocation; set => Set(ref _retrieveCustomerLocation, value); }
-        private string _loadSOEdcon;
-        public string LoadSOEdcon { get => _loadSOEdcon; set => Set(ref _loadSOEdcon, value); }
-        private string _importSOEdcon;
-        public string ImportSOEdcon { get => _importSOEdcon; set => Set(ref _importSOEdcon, value); }
-        private bool _isISTermSelected;
-        public bool IsISTermSelected { get => _isISTermSelected; set => Set(ref _isISTermSelected, value); }
-        private string _loadHiddenColumns;
-        public string LoadHiddenColumns { get => _loadHiddenColumns; set => Set(ref _loadHiddenColumns, value); }
-        private string _reCalcuateTaxObject;
-        public string ReCalcuateTaxObject { get => _reCalcuateTaxObject; set => Set(ref _reCalcuateTaxObject, value); }
-        private string __isChkWithhold;
-        public string _isChkWithhold { get => __isChkWithhold; set => Set(ref __isChkWithhold, value); }
-        private string __countryDB;
-        public string _countryDB { get => __countryDB; set => Set(ref __countryDB, value); }
-        private string __taxesDB;
-        public string _taxesDB { get => __taxesDB; set => Set(ref __taxesDB, value); }
-        private string __termDB;
-        public string _termDB { get => __termDB; set => Set(ref __termDB, value); }
-        private string __currencyDB;
-        public string _currencyDB { get => __currencyDB; set => Set(ref __currencyDB, value); }
-        private string __tradeDiscountMatrixDB;
-        public string _tradeDiscountMatrixDB { get => __tradeDiscountMatrixDB; set => Set(ref __tradeDiscountMatrixDB, value); }
-        private string __tenderTypesDB;
-        public string _tenderTypesDB { get => __tenderTypesDB; set => Set(ref __tenderTypesDB, value); }
-        private string __customersDelLocImportExportDB;
-        public string _customersDelLocImportExportDB { get => __customersDelLocImportExportDB; set => Set(ref __customersDelLocImportExportDB, value); }
-        private string __budgetsTargetsDB;
-        public string _budgetsTargetsDB { get => __budgetsTargetsDB; set => Set(ref __budgetsTargetsDB, value); }
-        private ObservableCollection<CustomerContactsEntity> _allCustomerContacts;
-        public ObservableCollection<CustomerContactsEntity> AllCustomerContacts { get => _allCustomerContacts; set => Set(ref _allCustomerContacts, value); }
-        private string _loadCustomerEnquiryDayAndTimeInformation;
-        public string LoadCustomerEnquiryDayAndTimeInformation { get => _loadCustomerEnquiryDayAndTimeInformation; set => Set(ref _loadCustomerEnquiryDayAndTimeInformation, value); }
-    }
-
     public partial class VoucherPickerEntity : BaseEntity
     {
         private string _voucherCode;
@@ -4169,8 +3966,8 @@ namespace Palladium.Entities
         public decimal SelectedPaymentExchangeValue { get => _selectedPaymentExchangeValue; set => Set(ref _selectedPaymentExchangeValue, value); }
         private bool _selectedPaymentIsForeign;
         public bool SelectedPaymentIsForeign { get => _selectedPaymentIsForeign; set => Set(ref _selectedPaymentIsForeign, value); }
-        private string _fEFTPaymentList;
-        public string FEFTPaymentList { get => _fEFTPaymentList; set => Set(ref _fEFTPaymentList, value); }
+        private List<FEFTPaymentEntity> _fEFTPaymentList;
+        public List<FEFTPaymentEntity> FEFTPaymentList { get => _fEFTPaymentList; set => Set(ref _fEFTPaymentList, value); }
         private bool _isMaintainCenters;
         public bool IsMaintainCenters { get => _isMaintainCenters; set => Set(ref _isMaintainCenters, value); }
         private int _centersRemoved;

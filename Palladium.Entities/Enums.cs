@@ -60,13 +60,6 @@ namespace Palladium.Entities
         JobOrder = 55,
     }
 
-    public enum CustomSummaryProcess
-    {
-        Start = 0,
-        Calculate = 1,
-        Finalize = 2,
-    }
-
     public enum eDocType
     {
         FromBulkConvert = 0,

@@ -474,6 +474,15 @@ namespace Palladium.Common.Enums
         SOCredits = 2,
     }
 
+    /// <summary>How a lot number's counter part grows: by letter or by date.</summary>
+    public enum AutoIncrementTypes
+    {
+        [Description("Alpha")]
+        Alpha = 0,
+        [Description("Date")]
+        Date = 1,
+    }
+
     public enum BudgetTargetTypes
     {
         [Description("Budgets")]
@@ -592,6 +601,12 @@ namespace Palladium.Common.Enums
         None = 13,
         InvoicedQty = 14,
         Amount = 15,
+    }
+
+    public enum ContactOptions
+    {
+        customer = 0,
+        vendor = 1,
     }
 
     public enum ControlType
@@ -1345,6 +1360,14 @@ namespace Palladium.Common.Enums
         Unit = 7,
     }
 
+    /// <summary>The connection mode stored in tblEFDRegisterConfigKenya.intKenyaConfigurationType.</summary>
+    public enum KenyaEFDType
+    {
+        CentraliseAPI = 0,
+        Pergamon = 1,
+        ETIMS = 2,
+    }
+
     public enum KenyaTISType
     {
         TIMS = 0,
@@ -1412,11 +1435,6 @@ namespace Palladium.Common.Enums
         Warning = 0,
         Error = 1,
         Information = 2,
-    }
-
-    public enum ModuleBased
-    {
-        PointOfSale = 0,
     }
 
     public enum NAPrintMethod

@@ -27,11 +27,6 @@ using Palladium.Entities.YodleeEntities;
 
 namespace Palladium.Entities.Workshop
 {
-    public partial class GridColumnHeader : BaseEntity
-    {
-        private bool _dataContext;
-        public bool DataContext { get => _dataContext; set => Set(ref _dataContext, value); }
-    }
 
     public partial class ItemListEntity : BaseEntity
     {

@@ -1,0 +1,23 @@
+namespace Palladium.Common.Helpers
+{
+    /// <summary>
+    /// The C# callers' name for the settings library's exception of the same name: one thrown here
+    /// is caught as that one and shown by the error dialog with its title and remedy.
+    /// </summary>
+    public class InvalidUserOperationException : NorreLio.Palladium.Common.Settings.InvalidUserOperationException
+    {
+        public InvalidUserOperationException(string message)
+            : base(message)
+        {
+        }
+    }
+
+    /// <summary>The SMS gateway refused a send or its settings are wrong.</summary>
+    public class SMSGatewayException : NorreLio.Palladium.Common.Settings.SMSGatewayException
+    {
+        public SMSGatewayException(string message)
+            : base(message)
+        {
+        }
+    }
+}
