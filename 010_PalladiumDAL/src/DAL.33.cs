@@ -101,7 +101,7 @@ namespace Palladium.DAL
                         if (dr.Read())
                         {
                             monthlyContract.lngId = Convert.ToInt64(General.SafeGetInt64(dr, dr.GetOrdinal("lngId")));
-                            monthlyContract.lngContractType = Convert.ToInt64(General.SafeGetInt64(dr, dr.GetOrdinal("lngId")));
+                            monthlyContract.lngContractType = Convert.ToInt64(General.SafeGetInt64(dr, dr.GetOrdinal("lngContractType")));
                             monthlyContract.strContractType = General.SafeGetString(dr, dr.GetOrdinal("strContractType"));
                             monthlyContract.strDescription = General.SafeGetString(dr, dr.GetOrdinal("strDescription"));
                             monthlyContract.strContractNumber = General.SafeGetString(dr, dr.GetOrdinal("strContractNumber"));

@@ -1,5 +1,8 @@
-// 010 Palladium.DAL jobs (fixed assets, accounts, bins) on a company database made by the CreateDB
+// 010 Palladium.DAL jobs (fixed assets, accounts, bins, contracts, search grids, GL merge, trial balance) on a company database made by the CreateDB
 // script on the SQL Server stand-in.
+using System;
+using System.Collections.Generic;
+using System.Data;
 using System.Data.SqlClient;
 using System.Linq;
 using Palladium.DAL;
@@ -140,6 +143,80 @@ namespace Palladium.Tests.Schema
         {
             Assert.Throws<SqlException>(() => _dal.DepreciationMethods_Save(new DepreciationMethod { strDescription = "No code" }));
             Assert.Empty(_dal.DepreciationMethods_SelectAll());
+        }
+        [Fact]
+        public void ContractSavedTwiceKeepsItsIdAndDatedAmounts()
+        {
+            var contract = new Contracts { strDescription = "Cleaning", strContractNumber = "C-1", intGLNumber = "4000", strUserName = "Anna",
+                lstContractsDT = new List<ContractsDT> { new ContractsDT { dteFromDate = new DateTime(2026, 1, 1), dteToDate = new DateTime(2026, 6, 30), decAmount = 500m } } };
+            long id = _dal.Contracts_Save(contract);
+            contract.lngId = id;
+            contract.strDescription = "Cleaning, weekly";
+            contract.lstContractsDT = new List<ContractsDT>();
+            Assert.Equal(id, _dal.Contracts_Save(contract));
+
+            var read = _dal.Contracts_Select(id);
+            Assert.Equal("Cleaning, weekly", read.strDescription);
+            Assert.Equal(500m, read.lstContractsDT.Single().decAmount);
+            Assert.Single(_dal.ListMonthlyContracts("weekly"));
+        }
+
+        [Fact]
+        public void CustomerGridPagesInTheOrderAskedAndCountsAllMatches()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblCustomers (strCustName, strCustDesc, decBalDue) VALUES ('C1', 'Zulu', 5), ('C2', 'Alpha', 0), ('C3', 'Mike', 7), ('C4', 'Gone', 1)", cn).ExecuteNonQuery();
+                new SqlCommand("UPDATE tblCustomers SET bitInactive = 1 WHERE strCustName = 'C4'", cn).ExecuteNonQuery();
+            }
+
+            var page = _dal.GetGridCustomer(1, 2, "strCustDesc", true, "", true, false, false, out int total);
+            Assert.Equal(new[] { "Alpha", "Mike" }, page.Select(c => c.strCustDesc));
+            Assert.Equal(3, total);
+            Assert.Equal(new[] { "C1" }, _dal.GetGridCustomer(2, 1, "strCustDesc", true, "", true, false, true, out total).Select(c => c.strCustName));
+            Assert.Equal(2, total);
+        }
+
+        [Fact]
+        public void MergedAccountHandsItsPostingsAndBalanceToTheOther()
+        {
+            _dal.Account_Save(new Account { intGLNumber = "6100", strDesc = "Phone", intAccType = 5, decBalance = 30m });
+            _dal.Account_Save(new Account { intGLNumber = "6200", strDesc = "Internet", intAccType = 5, decBalance = 20m });
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblJournal (lngJourID, dteJournalDate) VALUES (1, '2026-03-01'); INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (1, '6100', 30)", cn).ExecuteNonQuery();
+                Assert.True(_dal.GLAccountMerge_Validate("6100", "6200"));
+                var tran = cn.BeginTransaction();
+                _dal.GLAccountsMerge("6100", "6200", "Communication", cn, tran);
+                tran.Commit();
+                Assert.Equal("6200", new SqlCommand("SELECT intGLNumber FROM tblJournalEnt WHERE lngJourID = 1", cn).ExecuteScalar());
+            }
+
+            Assert.Null(_dal.Accounts_Select("6100").intGLNumber);
+            var to = _dal.Accounts_Select("6200");
+            Assert.Equal("Communication", to.strDesc);
+            Assert.Equal(50m, to.decBalance);
+        }
+
+        [Fact]
+        public void TrialBalanceAsAtTakesBackWhatWasPostedLater()
+        {
+            _dal.Account_Save(new Account { intGLNumber = "1000", strDesc = "Bank", intAccType = 1, decBalance = 150m });
+            _dal.Account_Save(new Account { intGLNumber = "4000", strDesc = "Sales", intAccType = 4, decBalance = 150m });
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblJournal (lngJourID, dteJournalDate) VALUES (1, '2026-03-01'), (2, '2026-04-15');" +
+                    "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (1, '1000', 100), (1, '4000', -100), (2, '1000', 50), (2, '4000', -50)", cn).ExecuteNonQuery();
+            }
+
+            var later = _dal.ucRptTrialBalLoadQuery_2(true, false, false, Guid.Empty, new DateTime(2026, 3, 31)).AsEnumerable()
+                .ToDictionary(r => r.Field<string>(0), r => Convert.ToDecimal(r[1]));
+            Assert.Equal(-50m, later["1000"]);
+            Assert.Equal(-50m, later["4000"]);
+            Assert.Equal(2, _dal.ucRptTrialBalLoadQuery_1(true, false, false, Guid.Empty).Rows.Count);
         }
     }
 }

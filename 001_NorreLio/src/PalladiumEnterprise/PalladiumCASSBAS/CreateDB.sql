@@ -3212,17 +3212,17 @@ GO
 
 CREATE TABLE [dbo].[tblContractBill] (
     [strContDocID] nvarchar(100) NULL,
-    [dteSystemDate] nvarchar(100) NULL,
-    [dteJournalDate] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
     [strUserName] nvarchar(255) NULL,
     [strCustName] nvarchar(255) NULL,
     [strContractTo] nvarchar(100) NULL,
     [strReference] nvarchar(100) NULL,
-    [decSubTotal] nvarchar(100) NULL,
-    [decTotal] nvarchar(100) NULL,
+    [decSubTotal] decimal(19,4) NULL DEFAULT 0,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
     [strNotes] nvarchar(max) NULL,
-    [bitPrinted] nvarchar(100) NULL,
-    [bitEmailed] nvarchar(255) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
     [strSalesName] nvarchar(255) NULL,
     [strAddInfo] nvarchar(max) NULL,
     [strCurrency] nvarchar(100) NULL,
@@ -3239,26 +3239,26 @@ CREATE TABLE [dbo].[tblContractBill] (
     [strField10] nvarchar(100) NULL,
     [strField11] nvarchar(100) NULL,
     [strField12] nvarchar(100) NULL,
-    [col29] nvarchar(255) NULL,
-    [col30] nvarchar(255) NULL,
+    [dtpField13] datetime NULL,
+    [dtpField14] datetime NULL,
     [strSubFormated] nvarchar(100) NULL,
     [strTotFormatted] nvarchar(100) NULL,
-    [decDiscPerc] nvarchar(100) NULL,
-    [decDiscAmt] nvarchar(100) NULL,
-    [decDiscAmtF] nvarchar(100) NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
     [strDiscFormated] nvarchar(100) NULL,
     [strPaidBy] nvarchar(100) NULL,
     [strDelMetCode] nvarchar(100) NULL,
     [strContBillType] nvarchar(100) NULL,
-    [blnAllowAnnualIncrease] nvarchar(100) NULL,
-    [intContractPriceIncrease] nvarchar(100) NULL,
-    [col42] nvarchar(255) NULL,
-    [bitInactive] nvarchar(100) NULL,
+    [blnAllowAnnualIncrease] bit NULL DEFAULT 0,
+    [intContractPriceIncrease] int NULL,
+    [dtpIncreaseStartDate] datetime NULL,
+    [bitInactive] bit NULL DEFAULT 0,
     [strShipTo] nvarchar(100) NULL,
-    [decVAT] nvarchar(100) NULL,
-    [bitIsForeign] nvarchar(100) NULL,
-    [col47] nvarchar(255) NULL,
-    [col48] nvarchar(255) NULL,
+    [decVAT] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [dtpLastProcessDate] datetime NULL,
+    [intRevisionNumber] int NULL,
     [col49] nvarchar(255) NULL,
     [col50] nvarchar(255) NULL,
     [col51] nvarchar(255) NULL,
@@ -3271,7 +3271,10 @@ CREATE TABLE [dbo].[tblContractBill] (
     [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
     [decVATF] decimal(19,4) NULL DEFAULT 0,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strDepartment] nvarchar(100) NULL
+    [strDepartment] nvarchar(100) NULL,
+    [decTotalWeight] decimal(19,4) NULL DEFAULT 0,
+    [decTotalVolWeight] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCost] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -3761,6 +3764,7 @@ GO
 CREATE TABLE [dbo].[tblEmpMaterialIssueProfile] (
     [lngId] bigint IDENTITY(1,1) NOT NULL,
     [strName] nvarchar(255) NULL,
+    [strDescription] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
     CONSTRAINT [PK_tblEmpMaterialIssueProfile] PRIMARY KEY ([lngId])
 )
@@ -4172,6 +4176,7 @@ CREATE TABLE [dbo].[tblInvGroupSubCat] (
 GO
 
 CREATE TABLE [dbo].[tblInvImg] (
+    [Image_ID] int IDENTITY(1,1) NOT NULL,
     [strPartNumber] nvarchar(100) NULL,
     [bitDefaultImage] bit NULL DEFAULT 0,
     [imgData] varbinary(max) NULL
@@ -4471,7 +4476,10 @@ CREATE TABLE [dbo].[tblInvoiceDocDTBOM] (
     [strLocation] nvarchar(100) NULL,
     [strInvDocID] nvarchar(100) NULL,
     [intMainLineNo] int NULL,
-    [decQty] decimal(19,4) NULL DEFAULT 0
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decGLCalc] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -6487,7 +6495,12 @@ CREATE TABLE [dbo].[tblOrderDocDADTBOM] (
     [strPartItemNumber] nvarchar(100) NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0,
     [strOrdDocDAID] nvarchar(100) NULL,
-    [intMainLineNo] int NULL
+    [intMainLineNo] int NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decGLCalc] decimal(19,4) NULL DEFAULT 0,
+    [decBOMQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL
 )
 GO
 
@@ -6582,7 +6595,11 @@ CREATE TABLE [dbo].[tblOrderDocDTBOM] (
     [strLocName] nvarchar(255) NULL,
     [strOrdDocID] nvarchar(100) NULL,
     [intMainLineNo] int NULL,
-    [decQty] decimal(19,4) NULL DEFAULT 0
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decGLCalc] decimal(19,4) NULL DEFAULT 0,
+    [strDocType] nvarchar(10) NULL
 )
 GO
 
@@ -6989,7 +7006,12 @@ CREATE TABLE [dbo].[tblPickTicketsDTBOM] (
     [strPartItemNumber] nvarchar(100) NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0,
     [strPkTkDocId] nvarchar(100) NULL,
-    [intMainLineNo] int NULL
+    [intMainLineNo] int NULL,
+    [intLineNo] int NULL,
+    [lngBinId] bigint NULL,
+    [decGLCalc] decimal(19,4) NULL DEFAULT 0,
+    [decBOMQty] decimal(19,4) NULL DEFAULT 0,
+    [strLocName] nvarchar(255) NULL
 )
 GO
 
@@ -7710,7 +7732,8 @@ CREATE TABLE [dbo].[tblTax] (
     [strVendCustName] nvarchar(255) NULL,
     [lngTaxID] bigint NULL,
     [strCurrency] nvarchar(100) NULL,
-    [decExchange] decimal(19,4) NULL DEFAULT 0
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -7723,12 +7746,10 @@ CREATE TABLE [dbo].[tblTaxAllocations] (
 GO
 
 CREATE TABLE [dbo].[tblTaxDef] (
-    [strTaxName] nvarchar(255) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
-    [intPurchAcct] int NULL,
-    [intSalesAcct] int NULL
+    [strTaxName] nvarchar(255) NOT NULL,
+    [intPurchAcct] nvarchar(50) NULL,
+    [intSalesAcct] nvarchar(50) NULL,
+    [dteSystemDate] datetime NULL
 )
 GO
 
@@ -7895,8 +7916,8 @@ GO
 
 CREATE TABLE [dbo].[tblUtilitySalesPersons] (
     [strCode] nvarchar(100) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL
+    [strSalesName] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
 )
 GO
 
@@ -7913,14 +7934,14 @@ GO
 
 CREATE TABLE [dbo].[tblUtilityTaxDef] (
     [strTaxName] nvarchar(255) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL
+    [intPurchAcct] nvarchar(50) NULL,
+    [intSalesAcct] nvarchar(50) NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblUtilityTerms] (
     [strPPTerm] nvarchar(100) NULL,
-    [col2] nvarchar(255) NULL
+    [strTerm] nvarchar(100) NULL
 )
 GO
 
@@ -14373,3 +14394,3379 @@ BEGIN
     ORDER BY a.[strAssetCode];
 END
 GO
+
+-- Contract billing invoices: insert or update by document id; parameters left off keep the stored value.
+CREATE PROCEDURE [dbo].[prContractBillInvoice_Save]
+    @strContDocID nvarchar(100) = NULL,
+    @dteSystemDate datetime = NULL,
+    @dteJournalDate datetime = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @strCustName nvarchar(255) = NULL,
+    @strContractTo nvarchar(100) = NULL,
+    @strReference nvarchar(100) = NULL,
+    @decSubTotal decimal(19,4) = NULL,
+    @decTotal decimal(19,4) = NULL,
+    @decVAT decimal(19,4) = NULL,
+    @strNotes nvarchar(max) = NULL,
+    @strOrdDocID nvarchar(100) = NULL,
+    @bitPrinted bit = NULL,
+    @bitEmailed bit = NULL,
+    @strSalesName nvarchar(255) = NULL,
+    @strAddInfo nvarchar(max) = NULL,
+    @strCurrency nvarchar(100) = NULL,
+    @strTerm nvarchar(100) = NULL,
+    @strField1 nvarchar(100) = NULL,
+    @strField2 nvarchar(100) = NULL,
+    @strField3 nvarchar(100) = NULL,
+    @strField4 nvarchar(100) = NULL,
+    @strField5 nvarchar(100) = NULL,
+    @strField6 nvarchar(100) = NULL,
+    @strField7 nvarchar(100) = NULL,
+    @strField8 nvarchar(100) = NULL,
+    @strField9 nvarchar(100) = NULL,
+    @strField10 nvarchar(100) = NULL,
+    @strField11 nvarchar(100) = NULL,
+    @strField12 nvarchar(100) = NULL,
+    @dtpField13 datetime = NULL,
+    @dtpField14 datetime = NULL,
+    @strSubFormated nvarchar(100) = NULL,
+    @strTotFormatted nvarchar(100) = NULL,
+    @strVATFormatted nvarchar(100) = NULL,
+    @decDiscPerc decimal(19,4) = NULL,
+    @decDiscAmt decimal(19,4) = NULL,
+    @decDiscAmtF decimal(19,4) = NULL,
+    @strDiscFormatted nvarchar(100) = NULL,
+    @strPaidBy nvarchar(100) = NULL,
+    @strDelMethodCode nvarchar(100) = NULL,
+    @strContBillType nvarchar(100) = NULL,
+    @blnAllowAnnualIncrease bit = NULL,
+    @intContractPriceIncrease int = NULL,
+    @dtpIncreaseStartDate datetime = NULL,
+    @bitInactive bit = NULL,
+    @strShipTo nvarchar(100) = NULL,
+    @intRevisionNumber int = NULL,
+    @bitIsForeign bit = NULL,
+    @dtpLastProcessDate datetime = NULL,
+    @intTotalProcessCount int = NULL,
+    @decSubTotalF decimal(19,4) = NULL,
+    @decVATF decimal(19,4) = NULL,
+    @decTotalF decimal(19,4) = NULL,
+    @decExchange decimal(19,4) = NULL,
+    @strDepartment nvarchar(100) = NULL,
+    @decTotalWeight decimal(19,4) = NULL,
+    @decTotalVolWeight decimal(19,4) = NULL,
+    @decDeliveryCost decimal(19,4) = NULL
+AS
+BEGIN
+    IF EXISTS (SELECT 1 FROM [dbo].[tblContractBill] WHERE [strContDocID] = @strContDocID)
+        UPDATE [dbo].[tblContractBill] SET
+            [dteSystemDate] = ISNULL(@dteSystemDate, [dteSystemDate]),
+            [dteJournalDate] = ISNULL(@dteJournalDate, [dteJournalDate]),
+            [strUserName] = ISNULL(@strUserName, [strUserName]),
+            [strCustName] = ISNULL(@strCustName, [strCustName]),
+            [strContractTo] = ISNULL(@strContractTo, [strContractTo]),
+            [strReference] = ISNULL(@strReference, [strReference]),
+            [decSubTotal] = ISNULL(@decSubTotal, [decSubTotal]),
+            [decTotal] = ISNULL(@decTotal, [decTotal]),
+            [decVAT] = ISNULL(@decVAT, [decVAT]),
+            [strNotes] = ISNULL(@strNotes, [strNotes]),
+            [strOrdDocID] = ISNULL(@strOrdDocID, [strOrdDocID]),
+            [bitPrinted] = ISNULL(@bitPrinted, [bitPrinted]),
+            [bitEmailed] = ISNULL(@bitEmailed, [bitEmailed]),
+            [strSalesName] = ISNULL(@strSalesName, [strSalesName]),
+            [strAddInfo] = ISNULL(@strAddInfo, [strAddInfo]),
+            [strCurrency] = ISNULL(@strCurrency, [strCurrency]),
+            [strTerm] = ISNULL(@strTerm, [strTerm]),
+            [strField1] = ISNULL(@strField1, [strField1]),
+            [strField2] = ISNULL(@strField2, [strField2]),
+            [strField3] = ISNULL(@strField3, [strField3]),
+            [strField4] = ISNULL(@strField4, [strField4]),
+            [strField5] = ISNULL(@strField5, [strField5]),
+            [strField6] = ISNULL(@strField6, [strField6]),
+            [strField7] = ISNULL(@strField7, [strField7]),
+            [strField8] = ISNULL(@strField8, [strField8]),
+            [strField9] = ISNULL(@strField9, [strField9]),
+            [strField10] = ISNULL(@strField10, [strField10]),
+            [strField11] = ISNULL(@strField11, [strField11]),
+            [strField12] = ISNULL(@strField12, [strField12]),
+            [dtpField13] = ISNULL(@dtpField13, [dtpField13]),
+            [dtpField14] = ISNULL(@dtpField14, [dtpField14]),
+            [strSubFormated] = ISNULL(@strSubFormated, [strSubFormated]),
+            [strTotFormatted] = ISNULL(@strTotFormatted, [strTotFormatted]),
+            [strVATFormatted] = ISNULL(@strVATFormatted, [strVATFormatted]),
+            [decDiscPerc] = ISNULL(@decDiscPerc, [decDiscPerc]),
+            [decDiscAmt] = ISNULL(@decDiscAmt, [decDiscAmt]),
+            [decDiscAmtF] = ISNULL(@decDiscAmtF, [decDiscAmtF]),
+            [strDiscFormatted] = ISNULL(@strDiscFormatted, [strDiscFormatted]),
+            [strPaidBy] = ISNULL(@strPaidBy, [strPaidBy]),
+            [strDelMethodCode] = ISNULL(@strDelMethodCode, [strDelMethodCode]),
+            [strContBillType] = ISNULL(@strContBillType, [strContBillType]),
+            [blnAllowAnnualIncrease] = ISNULL(@blnAllowAnnualIncrease, [blnAllowAnnualIncrease]),
+            [intContractPriceIncrease] = ISNULL(@intContractPriceIncrease, [intContractPriceIncrease]),
+            [dtpIncreaseStartDate] = ISNULL(@dtpIncreaseStartDate, [dtpIncreaseStartDate]),
+            [bitInactive] = ISNULL(@bitInactive, [bitInactive]),
+            [strShipTo] = ISNULL(@strShipTo, [strShipTo]),
+            [intRevisionNumber] = ISNULL(@intRevisionNumber, [intRevisionNumber]),
+            [bitIsForeign] = ISNULL(@bitIsForeign, [bitIsForeign]),
+            [dtpLastProcessDate] = ISNULL(@dtpLastProcessDate, [dtpLastProcessDate]),
+            [intTotalProcessCount] = ISNULL(@intTotalProcessCount, [intTotalProcessCount]),
+            [decSubTotalF] = ISNULL(@decSubTotalF, [decSubTotalF]),
+            [decVATF] = ISNULL(@decVATF, [decVATF]),
+            [decTotalF] = ISNULL(@decTotalF, [decTotalF]),
+            [decExchange] = ISNULL(@decExchange, [decExchange]),
+            [strDepartment] = ISNULL(@strDepartment, [strDepartment]),
+            [decTotalWeight] = ISNULL(@decTotalWeight, [decTotalWeight]),
+            [decTotalVolWeight] = ISNULL(@decTotalVolWeight, [decTotalVolWeight]),
+            [decDeliveryCost] = ISNULL(@decDeliveryCost, [decDeliveryCost])
+        WHERE [strContDocID] = @strContDocID;
+    ELSE
+        INSERT INTO [dbo].[tblContractBill] ([strContDocID], [dteSystemDate], [dteJournalDate], [strUserName], [strCustName], [strContractTo], [strReference], [decSubTotal], [decTotal], [decVAT], [strNotes], [strOrdDocID], [bitPrinted], [bitEmailed], [strSalesName], [strAddInfo], [strCurrency], [strTerm], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [strField7], [strField8], [strField9], [strField10], [strField11], [strField12], [dtpField13], [dtpField14], [strSubFormated], [strTotFormatted], [strVATFormatted], [decDiscPerc], [decDiscAmt], [decDiscAmtF], [strDiscFormatted], [strPaidBy], [strDelMethodCode], [strContBillType], [blnAllowAnnualIncrease], [intContractPriceIncrease], [dtpIncreaseStartDate], [bitInactive], [strShipTo], [intRevisionNumber], [bitIsForeign], [dtpLastProcessDate], [intTotalProcessCount], [decSubTotalF], [decVATF], [decTotalF], [decExchange], [strDepartment], [decTotalWeight], [decTotalVolWeight], [decDeliveryCost])
+        VALUES (@strContDocID, @dteSystemDate, @dteJournalDate, @strUserName, @strCustName, @strContractTo, @strReference, ISNULL(@decSubTotal, 0), ISNULL(@decTotal, 0), ISNULL(@decVAT, 0), @strNotes, @strOrdDocID, ISNULL(@bitPrinted, 0), ISNULL(@bitEmailed, 0), @strSalesName, @strAddInfo, @strCurrency, @strTerm, @strField1, @strField2, @strField3, @strField4, @strField5, @strField6, @strField7, @strField8, @strField9, @strField10, @strField11, @strField12, @dtpField13, @dtpField14, @strSubFormated, @strTotFormatted, @strVATFormatted, ISNULL(@decDiscPerc, 0), ISNULL(@decDiscAmt, 0), ISNULL(@decDiscAmtF, 0), @strDiscFormatted, @strPaidBy, @strDelMethodCode, @strContBillType, ISNULL(@blnAllowAnnualIncrease, 0), @intContractPriceIncrease, @dtpIncreaseStartDate, ISNULL(@bitInactive, 0), @strShipTo, @intRevisionNumber, ISNULL(@bitIsForeign, 0), @dtpLastProcessDate, @intTotalProcessCount, ISNULL(@decSubTotalF, 0), ISNULL(@decVATF, 0), ISNULL(@decTotalF, 0), ISNULL(@decExchange, 0), @strDepartment, ISNULL(@decTotalWeight, 0), ISNULL(@decTotalVolWeight, 0), ISNULL(@decDeliveryCost, 0));
+END
+GO
+-- ===================== Monthly contracts (010 DAL.32/DAL.33) =====================
+CREATE TABLE [dbo].[tblContracts] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [lngContractType] bigint NOT NULL DEFAULT 0,
+    [strDescription] nvarchar(255) NULL,
+    [strContractNumber] nvarchar(100) NULL,
+    [strContactPerson] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitInactive] bit NOT NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL,
+    CONSTRAINT [PK_tblContracts] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblContractsDT] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [lngContractId] bigint NOT NULL,
+    [dteFromDate] datetime NOT NULL,
+    [dteToDate] datetime NOT NULL,
+    [decAmount] decimal(19,4) NOT NULL DEFAULT 0,
+    [strUserName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    CONSTRAINT [PK_tblContractsDT] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE PROCEDURE [dbo].[prContracts_List]
+    @SQstrSearchText nvarchar(255) = NULL,
+    @SQbitInactive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[lngId], c.[lngContractType], t.[strContractType], c.[strDescription], c.[strContractNumber], c.[strContactPerson],
+        c.[intGLNumber], ISNULL(c.[bitInactive], 0) AS [bitInactive]
+    FROM [dbo].[tblContracts] c
+    LEFT JOIN [dbo].[tblContractType] t ON t.[lngId] = c.[lngContractType]
+    WHERE (ISNULL(@SQbitInactive, 0) = 1 OR ISNULL(c.[bitInactive], 0) = 0)
+      AND (@SQstrSearchText IS NULL OR c.[strDescription] LIKE '%' + @SQstrSearchText + '%' OR c.[strContractNumber] LIKE '%' + @SQstrSearchText + '%'
+           OR c.[strContactPerson] LIKE '%' + @SQstrSearchText + '%' OR t.[strContractType] LIKE '%' + @SQstrSearchText + '%')
+    ORDER BY c.[strContractNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContract_Select]
+    @SQlngContractId bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[lngId], c.[lngContractType], t.[strContractType], c.[strDescription], c.[strContractNumber], c.[strContactPerson],
+        c.[intGLNumber], ISNULL(c.[bitInactive], 0) AS [bitInactive]
+    FROM [dbo].[tblContracts] c
+    LEFT JOIN [dbo].[tblContractType] t ON t.[lngId] = c.[lngContractType]
+    WHERE c.[lngId] = @SQlngContractId;
+    SELECT [lngId], [lngContractId], [dteFromDate], [dteToDate], [decAmount]
+    FROM [dbo].[tblContractsDT] WHERE [lngContractId] = @SQlngContractId ORDER BY [dteFromDate];
+END
+GO
+
+-- Insert or update; @SQlngId comes back with the contract's id.
+CREATE PROCEDURE [dbo].[prContracts_Save]
+    @SQlngId bigint = 0 OUTPUT,
+    @SQlngContractType bigint = 0,
+    @SQstrDescription nvarchar(255) = NULL,
+    @SQstrContractNumber nvarchar(100) = NULL,
+    @SQstrContactPerson nvarchar(255) = NULL,
+    @SQintGLNumber nvarchar(50) = NULL,
+    @SQstrUserName nvarchar(255) = NULL,
+    @SQbitInactive bit = 0
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblContracts] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblContracts] SET [lngContractType] = ISNULL(@SQlngContractType, 0), [strDescription] = @SQstrDescription,
+            [strContractNumber] = @SQstrContractNumber, [strContactPerson] = @SQstrContactPerson, [intGLNumber] = @SQintGLNumber,
+            [strUserName] = @SQstrUserName, [bitInactive] = ISNULL(@SQbitInactive, 0), [dteSystemDate] = GETDATE()
+        WHERE [lngId] = @SQlngId;
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblContracts] ([lngContractType], [strDescription], [strContractNumber], [strContactPerson], [intGLNumber], [strUserName], [bitInactive], [dteSystemDate])
+        VALUES (ISNULL(@SQlngContractType, 0), @SQstrDescription, @SQstrContractNumber, @SQstrContactPerson, @SQintGLNumber, @SQstrUserName, ISNULL(@SQbitInactive, 0), GETDATE());
+        SET @SQlngId = SCOPE_IDENTITY();
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractsDT_Save]
+    @SQlngId bigint = 0 OUTPUT,
+    @SQlngContractId bigint,
+    @SQdteFromDate datetime,
+    @SQdteToDate datetime,
+    @SQdecAmount decimal(19,4) = 0,
+    @SQstrUserName nvarchar(255) = NULL
+AS
+BEGIN
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblContractsDT] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblContractsDT] SET [lngContractId] = @SQlngContractId, [dteFromDate] = @SQdteFromDate, [dteToDate] = @SQdteToDate,
+            [decAmount] = ISNULL(@SQdecAmount, 0), [strUserName] = @SQstrUserName, [dteSystemDate] = GETDATE()
+        WHERE [lngId] = @SQlngId;
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblContractsDT] ([lngContractId], [dteFromDate], [dteToDate], [decAmount], [strUserName], [dteSystemDate])
+        VALUES (@SQlngContractId, @SQdteFromDate, @SQdteToDate, ISNULL(@SQdecAmount, 0), @SQstrUserName, GETDATE());
+        SET @SQlngId = SCOPE_IDENTITY();
+    END
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractsDT_Delete]
+    @SQlngContractId bigint
+AS
+BEGIN
+    DELETE FROM [dbo].[tblContractsDT] WHERE [lngContractId] = @SQlngContractId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContracts_Delete]
+    @SQlngContractId bigint
+AS
+BEGIN
+    DELETE FROM [dbo].[tblContractsDT] WHERE [lngContractId] = @SQlngContractId;
+    DELETE FROM [dbo].[tblContracts] WHERE [lngId] = @SQlngContractId;
+END
+GO
+
+-- ===================== Employee material issue profiles (010 DAL.34) =====================
+CREATE TABLE [dbo].[tblEmpMaterialIssueProfileDT] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [lngProfileId] bigint NOT NULL,
+    [strPartNumber] nvarchar(50) NOT NULL,
+    [intBudgetFrequency] int NOT NULL DEFAULT 0,
+    [decBudgetQty] decimal(19,4) NOT NULL DEFAULT 0,
+    CONSTRAINT [PK_tblEmpMaterialIssueProfileDT] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE PROCEDURE [dbo].[prEmpMaterialIssueProfile_List]
+    @SQstrSearchText nvarchar(255) = NULL,
+    @SQbitInactive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngId], [strName], [strDescription], ISNULL([bitInactive], 0) AS [bitInactive]
+    FROM [dbo].[tblEmpMaterialIssueProfile]
+    WHERE (ISNULL(@SQbitInactive, 0) = 1 OR ISNULL([bitInactive], 0) = 0)
+      AND (@SQstrSearchText IS NULL OR [strName] LIKE '%' + @SQstrSearchText + '%' OR [strDescription] LIKE '%' + @SQstrSearchText + '%')
+    ORDER BY [strName];
+END
+GO
+
+-- Insert or update; returns the profile's id.
+CREATE PROCEDURE [dbo].[prEmpMaterialProfile_Save]
+    @SQlngId bigint = 0,
+    @SQstrName nvarchar(255) = NULL,
+    @SQstrDescription nvarchar(255) = NULL,
+    @SQbitInactive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblEmpMaterialIssueProfile] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblEmpMaterialIssueProfile] SET [strName] = @SQstrName, [strDescription] = @SQstrDescription, [bitInactive] = ISNULL(@SQbitInactive, 0)
+        WHERE [lngId] = @SQlngId;
+    ELSE
+    BEGIN
+        INSERT INTO [dbo].[tblEmpMaterialIssueProfile] ([strName], [strDescription], [bitInactive]) VALUES (@SQstrName, @SQstrDescription, ISNULL(@SQbitInactive, 0));
+        SET @SQlngId = SCOPE_IDENTITY();
+    END
+    SELECT @SQlngId;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prEmpMaterialProfile_Select]
+    @SQlngProfileId bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngId], [strName], [strDescription], ISNULL([bitInactive], 0) AS [bitInactive]
+    FROM [dbo].[tblEmpMaterialIssueProfile] WHERE [lngId] = @SQlngProfileId;
+    SELECT d.[lngId], d.[lngProfileId], d.[strPartNumber], i.[strDesc], i.[strCategory], i.[strStockUnit] AS [strUnit],
+        ISNULL(d.[intBudgetFrequency], 0) AS [intBudgetFrequency], ISNULL(d.[decBudgetQty], 0) AS [decBudgetQty]
+    FROM [dbo].[tblEmpMaterialIssueProfileDT] d
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE d.[lngProfileId] = @SQlngProfileId ORDER BY d.[lngId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prEmpMaterialIssueProfile_Delete]
+    @lngID bigint
+AS
+BEGIN
+    DELETE FROM [dbo].[tblEmpMaterialIssueProfileDT] WHERE [lngProfileId] = @lngID;
+    DELETE FROM [dbo].[tblEmpMaterialIssueProfile] WHERE [lngId] = @lngID;
+END
+GO
+
+-- Deletes a profile's item lines (the key is the profile id; the lines are written again after).
+CREATE PROCEDURE [dbo].[prEmpMaterialProfileDT_Delete]
+    @SQlngId bigint
+AS
+BEGIN
+    DELETE FROM [dbo].[tblEmpMaterialIssueProfileDT] WHERE [lngProfileId] = @SQlngId;
+END
+GO
+
+-- How many employees use the profile (a profile in use is not deleted).
+CREATE PROCEDURE [dbo].[prGetEmpProfileCount]
+    @lngId bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT COUNT(*) FROM [dbo].[tblEmployees] WHERE [lngProfileId] = @lngId;
+END
+GO
+
+-- ===================== Contract billing invoices (010 DAL1, Palladium.DAL) =====================
+CREATE PROCEDURE [dbo].[prContractBillInvoice_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.*, ISNULL(c.[strCustDesc], b.[strCustName]) AS [CustomerName]
+    FROM [dbo].[tblContractBill] b
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = b.[strCustName]
+    ORDER BY b.[strContDocID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillInvoice_Select]
+    @strContDocID nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT * FROM [dbo].[tblContractBill] WHERE [strContDocID] = @strContDocID;
+END
+GO
+
+-- The invoice as it stands for an update run (its lines follow as a second result).
+CREATE PROCEDURE [dbo].[prContractBillInvoiceUpdate_Select]
+    @strContDocID nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT * FROM [dbo].[tblContractBill] WHERE [strContDocID] = @strContDocID;
+    SELECT * FROM [dbo].[tblContractBillDT] WHERE [strContDocID] = @strContDocID ORDER BY [intLineNo];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillInvoice_Search]
+    @strContDocID nvarchar(100) = NULL,
+    @strOrdDocID nvarchar(100) = NULL,
+    @strContBillType nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT * FROM [dbo].[tblContractBill]
+    WHERE (@strContDocID IS NULL OR [strContDocID] = @strContDocID)
+      AND (@strOrdDocID IS NULL OR [strOrdDocID] = @strOrdDocID)
+      AND (@strContBillType IS NULL OR [strContBillType] = @strContBillType)
+    ORDER BY [strContDocID];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillInvoice_Delete]
+    @strContDocID nvarchar(100)
+AS
+BEGIN
+    DELETE FROM [dbo].[tblContractBillDT] WHERE [strContDocID] = @strContDocID;
+    DELETE FROM [dbo].[tblContractBill] WHERE [strContDocID] = @strContDocID;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prContractBillInvoice_GetTotalProcessCount]
+    @strContDocID nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(ISNULL(MAX([intTotalProcessCount]), 0) AS int) FROM [dbo].[tblContractBill] WHERE [strContDocID] = @strContDocID;
+END
+GO
+
+-- A customer's contract billing invoices and their lines.
+CREATE PROCEDURE [dbo].[prContractBillEnquiries_Select]
+    @strCustName nvarchar(255)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT * FROM [dbo].[tblContractBill] WHERE [strCustName] = @strCustName ORDER BY [strContDocID];
+    SELECT d.* FROM [dbo].[tblContractBillDT] d INNER JOIN [dbo].[tblContractBill] b ON b.[strContDocID] = d.[strContDocID]
+    WHERE b.[strCustName] = @strCustName ORDER BY d.[strContDocID], d.[intLineNo];
+END
+GO
+
+-- Keeps a revision copy of the invoice header (next revision number per document).
+CREATE PROCEDURE [dbo].[prContractBillInvoiceDocREV_Save]
+    @SQDocNumber nvarchar(100),
+    @SQlngRevID bigint = NULL,
+    @SQintModule int = NULL
+AS
+BEGIN
+    DECLARE @intRev int = (SELECT ISNULL(MAX([intRevisionNumber]), 0) + 1 FROM [dbo].[tblInvoiceDocREV] WHERE [strInvDocID] = @SQDocNumber);
+    INSERT INTO [dbo].[tblInvoiceDocREV] ([dteSystemDate], [strUserName], [strInvDocID], [intRevisionNumber], [intModule], [lngEntID], [strCustName], [strCurrency],
+        [decExchange], [strTerm], [strSubFormated], [decSubTotal], [strVATFormatted], [decVAT], [strTotFormatted], [decTotal], [dteJournalDate], [strShipTo],
+        [strReference], [strNotes], [bitPrinted], [bitEmailed], [strSalesName], [strAddInfo], [bitIsForeign], [decSubTotalF], [decVATF], [decTotalF],
+        [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [strField7], [strField8], [strField9], [strField10], [strField11], [strField12],
+        [decDiscPerc], [decDiscAmt], [decDiscAmtF], [strDiscFormatted], [strDelMethodCode], [decTotalWeight], [decTotalVolWeight], [strContractTo], [strContBillType],
+        [blnAllowAnnualIncrease], [intContractPriceIncrease], [bitInactive], [strOrdDocID], [strPaidBy], [decDeliveryCost], [dteRevisionDate])
+    SELECT [dteSystemDate], [strUserName], [strContDocID], @intRev, @SQintModule, @SQlngRevID, [strCustName], [strCurrency],
+        [decExchange], [strTerm], [strSubFormated], [decSubTotal], [strVATFormatted], [decVAT], [strTotFormatted], [decTotal], [dteJournalDate], [strShipTo],
+        [strReference], [strNotes], [bitPrinted], [bitEmailed], [strSalesName], [strAddInfo], [bitIsForeign], [decSubTotalF], [decVATF], [decTotalF],
+        [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [strField7], [strField8], [strField9], [strField10], [strField11], [strField12],
+        [decDiscPerc], [decDiscAmt], [decDiscAmtF], [strDiscFormatted], [strDelMethodCode], [decTotalWeight], [decTotalVolWeight], [strContractTo], [strContBillType],
+        [blnAllowAnnualIncrease], [intContractPriceIncrease], [bitInactive], [strOrdDocID], [strPaidBy], [decDeliveryCost], GETDATE()
+    FROM [dbo].[tblContractBill] WHERE [strContDocID] = @SQDocNumber;
+    UPDATE [dbo].[tblContractBill] SET [intRevisionNumber] = @intRev WHERE [strContDocID] = @SQDocNumber;
+END
+GO
+
+-- ===================== GL accounts: merge, renumbering, legend, budgets (010 DAL, DAL.2.4, DAL.30, DAL.32) =====================
+-- Rows back when the merge would lose department figures: a department the "from" account
+-- carries that the "to" account does not.
+CREATE PROCEDURE [dbo].[prAccountsMerge_ValidateDept]
+    @SQintGLNumberFrom nvarchar(50),
+    @SQintGLNumberTo nvarchar(50)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT f.[intDept] FROM [dbo].[tblAccountsDept] f
+    WHERE f.[intGLNumber] = @SQintGLNumberFrom
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblAccountsDept] t WHERE t.[intGLNumber] = @SQintGLNumberTo AND t.[intDept] = f.[intDept]);
+END
+GO
+
+-- Moves everything posted to the "from" account onto the "to" account, adds its balances and
+-- budgets to the "to" account, and removes the "from" account.
+CREATE PROCEDURE [dbo].[prAccounts_Merge]
+    @SQintGLNumberFrom nvarchar(50),
+    @SQintGLNumberTo nvarchar(50),
+    @SQstrGLDescTo nvarchar(255) = NULL
+AS
+BEGIN
+    UPDATE t SET
+        [decOpenBalance] = ISNULL(t.[decOpenBalance], 0) + ISNULL(f.[decOpenBalance], 0),
+        [decBalance] = ISNULL(t.[decBalance], 0) + ISNULL(f.[decBalance], 0),
+        [decLYOpenBalance] = ISNULL(t.[decLYOpenBalance], 0) + ISNULL(f.[decLYOpenBalance], 0),
+        [decLYEndBalance] = ISNULL(t.[decLYEndBalance], 0) + ISNULL(f.[decLYEndBalance], 0),
+        [decOpenBalanceF] = ISNULL(t.[decOpenBalanceF], 0) + ISNULL(f.[decOpenBalanceF], 0),
+        [decBalanceF] = ISNULL(t.[decBalanceF], 0) + ISNULL(f.[decBalanceF], 0),
+        [strDesc] = ISNULL(@SQstrGLDescTo, t.[strDesc]),
+        [bitUsed] = CASE WHEN ISNULL(t.[bitUsed], 0) = 1 OR ISNULL(f.[bitUsed], 0) = 1 THEN 1 ELSE 0 END
+    FROM [dbo].[tblAccounts] t
+    INNER JOIN [dbo].[tblAccounts] f ON f.[intGLNumber] = @SQintGLNumberFrom
+    WHERE t.[intGLNumber] = @SQintGLNumberTo;
+    UPDATE [dbo].[tblJournalEnt] SET [intGLNumber] = @SQintGLNumberTo WHERE [intGLNumber] = @SQintGLNumberFrom;
+    UPDATE [dbo].[tblJournalEntLY] SET [intGLNumber] = @SQintGLNumberTo WHERE [intGLNumber] = @SQintGLNumberFrom;
+    UPDATE [dbo].[tblJournalEntHist] SET [intGLNumber] = @SQintGLNumberTo WHERE [intGLNumber] = @SQintGLNumberFrom;
+    UPDATE t SET [decBalance] = ISNULL(t.[decBalance], 0) + ISNULL(f.[decBalance], 0)
+    FROM [dbo].[tblAccountsDept] t
+    INNER JOIN [dbo].[tblAccountsDept] f ON f.[intGLNumber] = @SQintGLNumberFrom AND f.[intDept] = t.[intDept]
+    WHERE t.[intGLNumber] = @SQintGLNumberTo;
+    DELETE FROM [dbo].[tblAccountsDept] WHERE [intGLNumber] = @SQintGLNumberFrom
+        AND [intDept] IN (SELECT [intDept] FROM [dbo].[tblAccountsDept] WHERE [intGLNumber] = @SQintGLNumberTo);
+    UPDATE [dbo].[tblAccountsDept] SET [intGLNumber] = @SQintGLNumberTo WHERE [intGLNumber] = @SQintGLNumberFrom;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblAcctBudgets] WHERE [intGLNumber] = @SQintGLNumberTo)
+    BEGIN
+        UPDATE t SET [decPeriod1] = ISNULL(t.[decPeriod1], 0) + ISNULL(f.[decPeriod1], 0), [decPeriod2] = ISNULL(t.[decPeriod2], 0) + ISNULL(f.[decPeriod2], 0),
+            [decPeriod3] = ISNULL(t.[decPeriod3], 0) + ISNULL(f.[decPeriod3], 0), [decPeriod4] = ISNULL(t.[decPeriod4], 0) + ISNULL(f.[decPeriod4], 0),
+            [decPeriod5] = ISNULL(t.[decPeriod5], 0) + ISNULL(f.[decPeriod5], 0), [decPeriod6] = ISNULL(t.[decPeriod6], 0) + ISNULL(f.[decPeriod6], 0),
+            [decPeriod7] = ISNULL(t.[decPeriod7], 0) + ISNULL(f.[decPeriod7], 0), [decPeriod8] = ISNULL(t.[decPeriod8], 0) + ISNULL(f.[decPeriod8], 0),
+            [decPeriod9] = ISNULL(t.[decPeriod9], 0) + ISNULL(f.[decPeriod9], 0), [decPeriod10] = ISNULL(t.[decPeriod10], 0) + ISNULL(f.[decPeriod10], 0),
+            [decPeriod11] = ISNULL(t.[decPeriod11], 0) + ISNULL(f.[decPeriod11], 0), [decPeriod12] = ISNULL(t.[decPeriod12], 0) + ISNULL(f.[decPeriod12], 0)
+        FROM [dbo].[tblAcctBudgets] t
+        INNER JOIN [dbo].[tblAcctBudgets] f ON f.[intGLNumber] = @SQintGLNumberFrom
+        WHERE t.[intGLNumber] = @SQintGLNumberTo;
+        DELETE FROM [dbo].[tblAcctBudgets] WHERE [intGLNumber] = @SQintGLNumberFrom;
+    END
+    ELSE
+        UPDATE [dbo].[tblAcctBudgets] SET [intGLNumber] = @SQintGLNumberTo WHERE [intGLNumber] = @SQintGLNumberFrom;
+    DELETE FROM [dbo].[tblAccountsSec] WHERE [intGLNumber] = @SQintGLNumberFrom;
+    DELETE FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @SQintGLNumberFrom;
+END
+GO
+
+-- The company schema holds no constraints on account-number columns, so renumbering has none
+-- to drop or put back.
+CREATE PROCEDURE [dbo].[prAccountNumberRelatedConstraint_Drop]
+AS
+BEGIN
+    SET NOCOUNT ON;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prAccountNumberRelatedConstraint_Add]
+AS
+BEGIN
+    SET NOCOUNT ON;
+END
+GO
+
+-- Account number ranges per account type.
+CREATE PROCEDURE [dbo].[SQLoadAccountLegend]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT l.[intAccType], t.[strAcctType], l.[intGLNumberFrom], l.[intGLNumberTo]
+    FROM [dbo].[tblAccountsLegend] l
+    LEFT JOIN [dbo].[tblAccountType] t ON t.[intAcctTypeID] = l.[intAccType]
+    ORDER BY l.[intAccType];
+END
+GO
+
+-- Budgets per account (12 periods) with the account's description.
+CREATE PROCEDURE [dbo].[GetAllGLBudgets]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.[intGLNumber], a.[strDesc], b.[decPeriod1], b.[decPeriod2], b.[decPeriod3], b.[decPeriod4], b.[decPeriod5], b.[decPeriod6],
+        b.[decPeriod7], b.[decPeriod8], b.[decPeriod9], b.[decPeriod10], b.[decPeriod11], b.[decPeriod12],
+        ISNULL(b.[decPeriod1], 0) + ISNULL(b.[decPeriod2], 0) + ISNULL(b.[decPeriod3], 0) + ISNULL(b.[decPeriod4], 0) + ISNULL(b.[decPeriod5], 0) + ISNULL(b.[decPeriod6], 0)
+        + ISNULL(b.[decPeriod7], 0) + ISNULL(b.[decPeriod8], 0) + ISNULL(b.[decPeriod9], 0) + ISNULL(b.[decPeriod10], 0) + ISNULL(b.[decPeriod11], 0) + ISNULL(b.[decPeriod12], 0) AS [decTotal]
+    FROM [dbo].[tblAcctBudgets] b
+    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = b.[intGLNumber]
+    ORDER BY b.[intGLNumber];
+END
+GO
+
+-- Budgets per account and department.
+CREATE PROCEDURE [dbo].[GetAllDeptBudgets]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.[intGLNumber], a.[strDesc], b.[intDept], d.[strDesc] AS [strDeptDesc], b.[decPeriod1], b.[decPeriod2], b.[decPeriod3], b.[decPeriod4], b.[decPeriod5], b.[decPeriod6],
+        b.[decPeriod7], b.[decPeriod8], b.[decPeriod9], b.[decPeriod10], b.[decPeriod11], b.[decPeriod12],
+        ISNULL(b.[decPeriod1], 0) + ISNULL(b.[decPeriod2], 0) + ISNULL(b.[decPeriod3], 0) + ISNULL(b.[decPeriod4], 0) + ISNULL(b.[decPeriod5], 0) + ISNULL(b.[decPeriod6], 0)
+        + ISNULL(b.[decPeriod7], 0) + ISNULL(b.[decPeriod8], 0) + ISNULL(b.[decPeriod9], 0) + ISNULL(b.[decPeriod10], 0) + ISNULL(b.[decPeriod11], 0) + ISNULL(b.[decPeriod12], 0) AS [decTotal]
+    FROM [dbo].[tblAccountsDeptB] b
+    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = b.[intGLNumber]
+    LEFT JOIN [dbo].[tblDepartments] d ON d.[intDept] = b.[intDept]
+    ORDER BY b.[intGLNumber], b.[intDept];
+END
+GO
+
+-- A journal that has been reversed is no longer waiting to be reversed.
+CREATE PROCEDURE [dbo].[UpdateReverseFlgJournal]
+    @JournalIds bigint
+AS
+BEGIN
+    UPDATE [dbo].[tblJournal] SET [bitIstobeReversed] = 0 WHERE [lngJourID] = @JournalIds;
+END
+GO
+
+-- ===================== Inventory: categories, items, images, bins, sales BOMs =====================
+CREATE PROCEDURE [dbo].[prInvCategory_DeleteSubCategoryByCategory]
+    @SQstrCategory nvarchar(100),
+    @SQstrParentCategory nvarchar(100)
+AS
+BEGIN
+    DELETE FROM [dbo].[tblInvGroupSubCat] WHERE [strParentSubCategory] = @SQstrCategory AND [strParentCategory] = @SQstrParentCategory;
+    DELETE FROM [dbo].[tblInvSubCat] WHERE [strCategory] = @SQstrCategory AND [strParentCategory] = @SQstrParentCategory;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvCategory_DeleteSubCategoryGroupByCategory]
+    @SQstrCategory nvarchar(100),
+    @SQstrParentSubCategory nvarchar(100),
+    @SQstrParentCategory nvarchar(100)
+AS
+BEGIN
+    DELETE FROM [dbo].[tblInvGroupSubCat] WHERE [strCategory] = @SQstrCategory AND [strParentSubCategory] = @SQstrParentSubCategory AND [strParentCategory] = @SQstrParentCategory;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInventory_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.* FROM [dbo].[tblInv] t ORDER BY t.[strPartNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prInvImg_Search]
+    @Image_ID int = NULL,
+    @strPartNumber nvarchar(100) = NULL,
+    @bitDefaultImage bit = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [Image_ID], [strPartNumber], [imgData], CAST(ISNULL([bitDefaultImage], 0) AS bigint) AS [bitDefaultImage]
+    FROM [dbo].[tblInvImg]
+    WHERE (@Image_ID IS NULL OR [Image_ID] = @Image_ID)
+      AND (@strPartNumber IS NULL OR [strPartNumber] = @strPartNumber)
+      AND (@bitDefaultImage IS NULL OR ISNULL([bitDefaultImage], 0) = @bitDefaultImage)
+    ORDER BY [Image_ID];
+END
+GO
+
+-- Bins of a location for the bin report set-up, searched on code and description.
+CREATE PROCEDURE [dbo].[prRptGetBinItemsForSetup]
+    @SQstrLocName nvarchar(255),
+    @SQstrSearch nvarchar(255) = NULL,
+    @SQbitIncludeInActive bit = 0,
+    @SQbitItem bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.[lngId] AS [lngBinId], b.[strBinCode], b.[strDescription]
+    FROM [dbo].[tblInvLocBin] b
+    WHERE b.[strLocName] = @SQstrLocName
+      AND (ISNULL(@SQbitIncludeInActive, 0) = 1 OR ISNULL(b.[bitInactive], 0) = 0)
+      AND (@SQstrSearch IS NULL OR b.[strBinCode] LIKE '%' + @SQstrSearch + '%' OR b.[strDescription] LIKE '%' + @SQstrSearch + '%')
+    ORDER BY b.[strBinCode];
+END
+GO
+
+-- Items on hand per bin of a location: bin id, part number, item description, bin code, on hand,
+-- bin description. @SQstrSearch is the comma list chosen (part numbers when @SQbitItem, else bin
+-- codes); as at a past date the quantities moved since are taken back off.
+CREATE PROCEDURE [dbo].[prRptGetBinLocationItemsByBinByItem]
+    @SQstrLocName nvarchar(255),
+    @SQstrSearch nvarchar(max) = NULL,
+    @SQdteDate datetime = NULL,
+    @SQbitSynopsis bit = 0,
+    @SQbitItem bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.[lngId] AS [lngBinId], e.[strPartNumber], i.[strDesc], b.[strBinCode],
+        ISNULL(e.[decOnHand], 0) - CASE WHEN ISNULL(@SQbitSynopsis, 0) = 1 THEN ISNULL((SELECT SUM(ISNULL(d.[decQty], 0)) FROM [dbo].[tblInvTrackingDTBin] d
+            INNER JOIN [dbo].[tblInvTrackingDT] td ON td.[lngInvTrackId] = d.[lngInvTrackId] AND td.[intLineNo] = d.[intLineNo]
+            INNER JOIN [dbo].[tblInvTracking] tr ON tr.[lngInvTrackID] = d.[lngInvTrackId]
+            WHERE td.[strPartNumber] = e.[strPartNumber] AND d.[lngBinId] = e.[lngBinId] AND tr.[dteJournalDate] > @SQdteDate), 0) ELSE 0 END AS [decOnHand],
+        b.[strDescription]
+    FROM [dbo].[tblInvExtBin] e
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = e.[lngBinId]
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = e.[strPartNumber]
+    WHERE e.[strLocName] = @SQstrLocName
+      AND (@SQstrSearch IS NULL OR @SQstrSearch = ''
+           OR (ISNULL(@SQbitItem, 1) = 1 AND e.[strPartNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQstrSearch, ',')))
+           OR (ISNULL(@SQbitItem, 1) = 0 AND b.[strBinCode] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQstrSearch, ','))))
+    ORDER BY CASE WHEN ISNULL(@SQbitItem, 1) = 1 THEN e.[strPartNumber] ELSE b.[strBinCode] END, b.[strBinCode];
+END
+GO
+
+-- Component lines kept with a sales document (SI invoices/credit notes, SO/QU/QS orders and
+-- quotes, DA delivery advices, SP pick tickets).
+CREATE PROCEDURE [dbo].[prSalesBOM_Save]
+    @SQstrInvDocId nvarchar(100),
+    @SQintLineNo int = 0,
+    @SQintMainLineNo int = 0,
+    @SQstrPartNumber nvarchar(100),
+    @SQstrLocation nvarchar(255) = NULL,
+    @SQdecQty decimal(19,4) = 0,
+    @SQlngBinId bigint = NULL,
+    @SQstrTransactionType nvarchar(10),
+    @SQdecBOMQty decimal(19,4) = 0,
+    @SQdecGLCalc decimal(19,4) = 0
+AS
+BEGIN
+    IF @SQstrTransactionType = 'SI'
+        INSERT INTO [dbo].[tblInvoiceDocDTBOM] ([strInvDocID], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocation], [decQty], [lngBinId], [decBOMQty], [decGLCalc])
+        VALUES (@SQstrInvDocId, @SQintLineNo, @SQintMainLineNo, @SQstrPartNumber, @SQstrLocation, @SQdecQty, @SQlngBinId, @SQdecBOMQty, @SQdecGLCalc);
+    ELSE IF @SQstrTransactionType = 'DA'
+        INSERT INTO [dbo].[tblOrderDocDADTBOM] ([strOrdDocDAID], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocName], [decQty], [lngBinId], [decBOMQty], [decGLCalc])
+        VALUES (@SQstrInvDocId, @SQintLineNo, @SQintMainLineNo, @SQstrPartNumber, @SQstrLocation, @SQdecQty, @SQlngBinId, @SQdecBOMQty, @SQdecGLCalc);
+    ELSE IF @SQstrTransactionType = 'SP'
+        INSERT INTO [dbo].[tblPickTicketsDTBOM] ([strPkTkDocId], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocName], [decQty], [lngBinId], [decBOMQty], [decGLCalc])
+        VALUES (@SQstrInvDocId, @SQintLineNo, @SQintMainLineNo, @SQstrPartNumber, @SQstrLocation, @SQdecQty, @SQlngBinId, @SQdecBOMQty, @SQdecGLCalc);
+    ELSE
+        INSERT INTO [dbo].[tblOrderDocDTBOM] ([strOrdDocID], [strDocType], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocName], [decQty], [lngBinId], [decBOMQty], [decGLCalc])
+        VALUES (@SQstrInvDocId, @SQstrTransactionType, @SQintLineNo, @SQintMainLineNo, @SQstrPartNumber, @SQstrLocation, @SQdecQty, @SQlngBinId, @SQdecBOMQty, @SQdecGLCalc);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prSalesBOM_Delete]
+    @SQstrInvDocId nvarchar(100),
+    @SQstrTransactionType nvarchar(10)
+AS
+BEGIN
+    IF @SQstrTransactionType = 'SI'
+        DELETE FROM [dbo].[tblInvoiceDocDTBOM] WHERE [strInvDocID] = @SQstrInvDocId;
+    ELSE IF @SQstrTransactionType = 'DA'
+        DELETE FROM [dbo].[tblOrderDocDADTBOM] WHERE [strOrdDocDAID] = @SQstrInvDocId;
+    ELSE IF @SQstrTransactionType = 'SP'
+        DELETE FROM [dbo].[tblPickTicketsDTBOM] WHERE [strPkTkDocId] = @SQstrInvDocId;
+    ELSE
+        DELETE FROM [dbo].[tblOrderDocDTBOM] WHERE [strOrdDocID] = @SQstrInvDocId AND ISNULL([strDocType], @SQstrTransactionType) = @SQstrTransactionType;
+END
+GO
+
+-- An item's components (with its bin at the location and its selling price on the price list),
+-- or, given a document, the component lines saved with it.
+CREATE PROCEDURE [dbo].[prItemBOM_SelectAll]
+    @SQstrPartNumber nvarchar(100) = NULL,
+    @SQstrLocName nvarchar(255) = NULL,
+    @SQintLineNo int = 0,
+    @SQGPCalcLPP int = 0,
+    @SQGPCalcInvLevel int = 0,
+    @SQPricelist nvarchar(100) = NULL,
+    @SQstrDocId nvarchar(100) = NULL,
+    @SQstrDocType nvarchar(10) = NULL,
+    @SQDocDate datetime = NULL,
+    @SQdteDocDate datetime = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #bom ([strPartNumber] nvarchar(100), [strDocId] nvarchar(100), [intLineNo] int, [intMainLineNo] int, [strItemPartNumber] nvarchar(100),
+        [strLocName] nvarchar(255), [decBOMQty] decimal(19,4), [decQty] decimal(19,4), [lngBinId] bigint, [decGLCalc] decimal(19,4));
+    IF @SQstrDocId IS NOT NULL AND @SQstrDocId <> ''
+    BEGIN
+        IF @SQstrDocType = 'SI'
+            INSERT INTO #bom SELECT NULL, [strInvDocID], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocation], [decBOMQty], [decQty], [lngBinId], [decGLCalc]
+            FROM [dbo].[tblInvoiceDocDTBOM] WHERE [strInvDocID] = @SQstrDocId;
+        ELSE IF @SQstrDocType = 'DA'
+            INSERT INTO #bom SELECT NULL, [strOrdDocDAID], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocName], [decBOMQty], [decQty], [lngBinId], [decGLCalc]
+            FROM [dbo].[tblOrderDocDADTBOM] WHERE [strOrdDocDAID] = @SQstrDocId;
+        ELSE IF @SQstrDocType = 'SP'
+            INSERT INTO #bom SELECT NULL, [strPkTkDocId], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocName], [decBOMQty], [decQty], [lngBinId], [decGLCalc]
+            FROM [dbo].[tblPickTicketsDTBOM] WHERE [strPkTkDocId] = @SQstrDocId;
+        ELSE
+            INSERT INTO #bom SELECT NULL, [strOrdDocID], [intLineNo], [intMainLineNo], [strPartItemNumber], [strLocName], [decBOMQty], [decQty], [lngBinId], [decGLCalc]
+            FROM [dbo].[tblOrderDocDTBOM] WHERE [strOrdDocID] = @SQstrDocId AND (@SQstrDocType IS NULL OR ISNULL([strDocType], @SQstrDocType) = @SQstrDocType);
+    END
+    ELSE
+        INSERT INTO #bom
+        SELECT b.[strPartNumber], NULL, ISNULL(@SQintLineNo, 0), ISNULL(@SQintLineNo, 0), b.[strPartItemNumber], ISNULL(b.[strLocName], @SQstrLocName),
+            ISNULL(b.[intQtyToUse], 0), ISNULL(b.[intQtyToUse], 0),
+            (SELECT TOP 1 x.[lngBinId] FROM [dbo].[tblInvExtBin] x WHERE x.[strPartNumber] = b.[strPartItemNumber] AND x.[strLocName] = ISNULL(b.[strLocName], @SQstrLocName) ORDER BY ISNULL(x.[bitDefault], 0) DESC),
+            0
+        FROM [dbo].[tblInvBOM] b
+        WHERE b.[strPartNumber] = @SQstrPartNumber AND (@SQstrLocName IS NULL OR b.[strLocName] IS NULL OR b.[strLocName] = @SQstrLocName);
+    SELECT ISNULL(m.[strPartNumber], '') AS [strPartNumber], mi.[strDesc], m.[strDocId], m.[lngBinId], lb.[strBinCode], m.[intLineNo], m.[decBOMQty], m.[decQty],
+        m.[strItemPartNumber], ci.[strDesc] AS [strItemPartNumDesc], m.[intMainLineNo], ISNULL(ci.[bitAutoBuild], 0) AS [bitAutoBuildSameLoc],
+        ISNULL(m.[decGLCalc], 0) AS [GPCalc], ci.[strSellUnit] AS [strUOM],
+        (SELECT TOP 1 p.[decMarkupPrice] FROM [dbo].[tblPricelistsItems] p WHERE p.[strPartNumber] = m.[strItemPartNumber] AND p.[strPriceLevel] = @SQPricelist) AS [decSelling],
+        m.[strLocName]
+    FROM #bom m
+    LEFT JOIN [dbo].[tblInv] mi ON mi.[strPartNumber] = m.[strPartNumber]
+    LEFT JOIN [dbo].[tblInv] ci ON ci.[strPartNumber] = m.[strItemPartNumber]
+    LEFT JOIN [dbo].[tblInvLocBin] lb ON lb.[lngId] = m.[lngBinId]
+    ORDER BY m.[intMainLineNo], m.[intLineNo];
+END
+GO
+
+-- ===================== Conversion import (001 frmImportPastelConvWizard, 010 DAL.34) =====================
+-- The wizard fills the tblUtility* tables from the lists the user mapped; these procedures take
+-- them into the company and return the counts the wizard shows.
+CREATE TABLE [dbo].[tblUtilityInvCat] (
+    [strCategory] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityInvLoc] (
+    [strLocName] nvarchar(255) NOT NULL,
+    [strDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityInv] (
+    [strPartNumber] nvarchar(50) NOT NULL,
+    [strDesc] nvarchar(500) NULL,
+    [intType] tinyint NULL,
+    [strAcctSet] nvarchar(100) NULL,
+    [strCategory] nvarchar(100) NULL,
+    [strBarCode] nvarchar(300) NULL,
+    [strBuyUnit] nvarchar(100) NULL,
+    [strStockUnit] nvarchar(100) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityTaxCodeExt] (
+    [strTaxCode] nvarchar(100) NOT NULL,
+    [strTaxName] nvarchar(255) NULL,
+    [intAllowedJournals] int NULL,
+    [intStatus] int NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [bitIncluded] bit NULL DEFAULT 0,
+    [bitRefundable] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityTaxCodesMap] (
+    [strTaxCode] nvarchar(100) NOT NULL,
+    [strTaxName] nvarchar(255) NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [bitExclusive] bit NULL DEFAULT 0,
+    [strTaxCodeSales] nvarchar(100) NULL,
+    [strTaxCodePurchases] nvarchar(100) NULL
+)
+GO
+
+CREATE PROCEDURE [dbo].[prConv_Inventory_Insert]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @cat int, @loc int, @inv int;
+    INSERT INTO [dbo].[tblInvCat] ([strCategory], [strDesc], [bitInactive])
+    SELECT u.[strCategory], u.[strDesc], 0 FROM [dbo].[tblUtilityInvCat] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblInvCat] c WHERE c.[strCategory] = u.[strCategory]);
+    SET @cat = @@ROWCOUNT;
+    INSERT INTO [dbo].[tblInvLoc] ([strLocName], [strDesc], [intType], [bitDefault])
+    SELECT u.[strLocName], u.[strDesc], 1, 0 FROM [dbo].[tblUtilityInvLoc] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLoc] l WHERE l.[strLocName] = u.[strLocName]);
+    SET @loc = @@ROWCOUNT;
+    INSERT INTO [dbo].[tblInv] ([strPartNumber], [strDesc], [intType], [strAcctSet], [strCategory], [strBarCode], [strBuyUnit], [strStockUnit], [decBuyToStock],
+        [bitInactive], [strField1], [strField2], [strField3], [strField4], [strField5], [strField6], [dteLastUpdated])
+    SELECT u.[strPartNumber], u.[strDesc], u.[intType], u.[strAcctSet], u.[strCategory], u.[strBarCode], u.[strBuyUnit], u.[strStockUnit], 1,
+        ISNULL(u.[bitInactive], 0), u.[strField1], u.[strField2], u.[strField3], u.[strField4], u.[strField5], u.[strField6], GETDATE()
+    FROM [dbo].[tblUtilityInv] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblInv] i WHERE i.[strPartNumber] = u.[strPartNumber]);
+    SET @inv = @@ROWCOUNT;
+    INSERT INTO [dbo].[tblInvExt] ([strPartNumber], [strLocName])
+    SELECT u.[strPartNumber], l.[strLocName] FROM [dbo].[tblUtilityInv] u CROSS JOIN [dbo].[tblUtilityInvLoc] l
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = u.[strPartNumber] AND e.[strLocName] = l.[strLocName]);
+    SELECT @cat AS [intINVCATRecCount], @loc AS [intINVLOCRecCount], @inv AS [intINVRecCount];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prConv_SalesPersons_Insert]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblSalesPersons] ([strSalesName], [bitInactive])
+    SELECT u.[strSalesName], ISNULL(u.[bitInactive], 0) FROM [dbo].[tblUtilitySalesPersons] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblSalesPersons] s WHERE s.[strSalesName] = u.[strSalesName]);
+    SELECT @@ROWCOUNT AS [intSPRecCount];
+END
+GO
+
+-- Tax definitions and codes from the wizard's lists; a mapped code not given in full becomes a
+-- code of the definition @Name, taxable when it has a rate, else non-taxable (exempt when the
+-- mapped code was marked exclusive with no rate).
+CREATE PROCEDURE [dbo].[prConv_TaxCodes_Insert]
+    @Name nvarchar(255),
+    @Taxable int,
+    @Exempt int,
+    @NonTaxable int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblTaxDef] ([strTaxName], [intPurchAcct], [intSalesAcct], [dteSystemDate])
+    SELECT u.[strTaxName], u.[intPurchAcct], u.[intSalesAcct], GETDATE() FROM [dbo].[tblUtilityTaxDef] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblTaxDef] d WHERE d.[strTaxName] = u.[strTaxName]);
+    INSERT INTO [dbo].[tblTaxCodes] ([strTaxCode], [strDescription], [intAllowedJournals])
+    SELECT u.[strTaxCode], MAX(u.[strTaxName]), MAX(u.[intAllowedJournals]) FROM [dbo].[tblUtilityTaxCodeExt] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblTaxCodes] c WHERE c.[strTaxCode] = u.[strTaxCode])
+    GROUP BY u.[strTaxCode];
+    INSERT INTO [dbo].[tblTaxCodeExt] ([strTaxCode], [strTaxName], [decRate], [bitIncluded], [intStatus])
+    SELECT u.[strTaxCode], u.[strTaxName], ISNULL(u.[decRate], 0), ISNULL(u.[bitIncluded], 0), u.[intStatus] FROM [dbo].[tblUtilityTaxCodeExt] u
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblTaxCodeExt] e WHERE e.[strTaxCode] = u.[strTaxCode] AND e.[strTaxName] = u.[strTaxName]);
+    INSERT INTO [dbo].[tblTaxCodes] ([strTaxCode], [strDescription])
+    SELECT m.[strTaxCode], MAX(m.[strTaxName]) FROM [dbo].[tblUtilityTaxCodesMap] m
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblTaxCodes] c WHERE c.[strTaxCode] = m.[strTaxCode])
+    GROUP BY m.[strTaxCode];
+    INSERT INTO [dbo].[tblTaxCodeExt] ([strTaxCode], [strTaxName], [decRate], [bitIncluded], [intStatus])
+    SELECT m.[strTaxCode], @Name, ISNULL(m.[decRate], 0), CASE WHEN ISNULL(m.[bitExclusive], 0) = 1 THEN 0 ELSE 1 END,
+        CASE WHEN ISNULL(m.[decRate], 0) <> 0 THEN @Taxable WHEN ISNULL(m.[bitExclusive], 0) = 1 THEN @Exempt ELSE @NonTaxable END
+    FROM [dbo].[tblUtilityTaxCodesMap] m
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblTaxCodeExt] e WHERE e.[strTaxCode] = m.[strTaxCode]);
+    SELECT COUNT(*) AS [intTAXRecCount] FROM [dbo].[tblTaxCodes];
+END
+GO
+
+-- ===================== Search grids (010 DAL.17, 009 SearchGrid) =====================
+-- Customers for the picker grid: active only when IsActive, only with open orders / balances when asked.
+-- One page (PageIndex from 1) in the order of the column OrderByField names, then TotalRows.
+CREATE PROCEDURE [dbo].[prGetGridCustomer]
+    @PageIndex int = 1,
+    @PageSize int = 50,
+    @OrderByField nvarchar(100) = NULL,
+    @Asc bit = 1,
+    @SearchText nvarchar(255) = NULL,
+    @IsActive bit = 0,
+    @IsOnlyOrders bit = 0,
+    @IsOnlyBalances bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @orderBy nvarchar(300) = QUOTENAME(ISNULL(NULLIF(@OrderByField, ''), 'strCustName')) + CASE WHEN ISNULL(@Asc, 1) = 1 THEN ' ASC' ELSE ' DESC' END;
+    SELECT c.[strCustName], ISNULL(c.[strCustDesc], '') AS [strCustDesc], ISNULL(c.[strCity], '') AS [strCity], ISNULL(c.[strPhone], '') AS [strPhone], ISNULL(c.[strField1], '') AS [strField1], ISNULL(c.[strField2], '') AS [strField2], ISNULL(c.[strField3], '') AS [strField3], ISNULL(c.[strField4], '') AS [strField4], ISNULL(c.[strField5], '') AS [strField5], ISNULL(c.[strField6], '') AS [strField6], ISNULL(c.[strCurrency], '') AS [strCurrency], CAST(ISNULL(c.[decBalDue], 0) AS decimal(19,4)) AS [decBalDue], CAST(ISNULL(c.[decBalDueF], 0) AS decimal(19,4)) AS [decBalDueF], CAST(ISNULL(c.[bitInactive], 0) AS bit) AS [bitInactive]
+    INTO #grid
+    FROM [dbo].[tblCustomers] c
+    WHERE (ISNULL(@IsActive, 0) = 0 OR ISNULL(c.[bitInactive], 0) = 0)
+      AND (ISNULL(@IsOnlyOrders, 0) = 0 OR ISNULL(c.[decOpenOrders], 0) <> 0)
+      AND (ISNULL(@IsOnlyBalances, 0) = 0 OR ISNULL(c.[decBalDue], 0) <> 0)
+      AND (@SearchText IS NULL OR @SearchText = '' OR c.[strCustName] LIKE '%' + @SearchText + '%' OR c.[strCustDesc] LIKE '%' + @SearchText + '%'
+           OR c.[strCity] LIKE '%' + @SearchText + '%' OR c.[strPhone] LIKE '%' + @SearchText + '%');
+    DECLARE @sql nvarchar(max) = N'SELECT g.* FROM (SELECT t.*, ROW_NUMBER() OVER (ORDER BY ' + @orderBy + N') AS [RowNum] FROM #grid t) g '
+        + N'WHERE g.[RowNum] > (@PageIndex - 1) * @PageSize AND g.[RowNum] <= @PageIndex * @PageSize ORDER BY g.[RowNum]';
+    EXEC sp_executesql @sql, N'@PageIndex int, @PageSize int', @PageIndex = @PageIndex, @PageSize = @PageSize;
+    SELECT CAST(COUNT(*) AS int) AS [TotalRows] FROM #grid;
+END
+GO
+
+-- Vendors for the picker grid, filtered as the customer grid.
+-- One page (PageIndex from 1) in the order of the column OrderByField names, then TotalRows.
+CREATE PROCEDURE [dbo].[prGetGridVendor]
+    @PageIndex int = 1,
+    @PageSize int = 50,
+    @OrderByField nvarchar(100) = NULL,
+    @Asc bit = 1,
+    @SearchText nvarchar(255) = NULL,
+    @IsActive bit = 0,
+    @IsOnlyOrders bit = 0,
+    @IsOnlyBalances bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @orderBy nvarchar(300) = QUOTENAME(ISNULL(NULLIF(@OrderByField, ''), 'strVendName')) + CASE WHEN ISNULL(@Asc, 1) = 1 THEN ' ASC' ELSE ' DESC' END;
+    SELECT v.[strVendName], ISNULL(v.[strVendDesc], '') AS [strVendDesc], ISNULL(v.[strCity], '') AS [strCity], ISNULL(v.[strPhone], '') AS [strPhone], CAST(ISNULL(v.[bitInventoryVendor], 0) AS bit) AS [bitInventoryVendor], ISNULL(v.[strField1], '') AS [strField1], ISNULL(v.[strField2], '') AS [strField2], ISNULL(v.[strField3], '') AS [strField3], ISNULL(v.[strField4], '') AS [strField4], ISNULL(v.[strField5], '') AS [strField5], ISNULL(v.[strField6], '') AS [strField6], ISNULL(v.[strCurrency], '') AS [strCurrency], CAST(ISNULL(v.[decBalDue], 0) AS decimal(19,4)) AS [decBalDue], CAST(ISNULL(v.[decBalDueF], 0) AS decimal(19,4)) AS [decBalDueF], CAST(ISNULL(v.[bitInactive], 0) AS bit) AS [bitInactive]
+    INTO #grid
+    FROM [dbo].[tblVendors] v
+    WHERE (ISNULL(@IsActive, 0) = 0 OR ISNULL(v.[bitInactive], 0) = 0)
+      AND (ISNULL(@IsOnlyOrders, 0) = 0 OR ISNULL(v.[decOpenOrders], 0) <> 0)
+      AND (ISNULL(@IsOnlyBalances, 0) = 0 OR ISNULL(v.[decBalDue], 0) <> 0)
+      AND (@SearchText IS NULL OR @SearchText = '' OR v.[strVendName] LIKE '%' + @SearchText + '%' OR v.[strVendDesc] LIKE '%' + @SearchText + '%'
+           OR v.[strCity] LIKE '%' + @SearchText + '%' OR v.[strPhone] LIKE '%' + @SearchText + '%');
+    DECLARE @sql nvarchar(max) = N'SELECT g.* FROM (SELECT t.*, ROW_NUMBER() OVER (ORDER BY ' + @orderBy + N') AS [RowNum] FROM #grid t) g '
+        + N'WHERE g.[RowNum] > (@PageIndex - 1) * @PageSize AND g.[RowNum] <= @PageIndex * @PageSize ORDER BY g.[RowNum]';
+    EXEC sp_executesql @sql, N'@PageIndex int, @PageSize int', @PageIndex = @PageIndex, @PageSize = @PageSize;
+    SELECT CAST(COUNT(*) AS int) AS [TotalRows] FROM #grid;
+END
+GO
+
+-- Items for the picker grid (IsItem leaves out services, type 4); a vendor item code that matches the search comes along.
+-- One page (PageIndex from 1) in the order of the column OrderByField names, then TotalRows.
+CREATE PROCEDURE [dbo].[prGetGridInventory]
+    @PageIndex int = 1,
+    @PageSize int = 50,
+    @OrderByField nvarchar(100) = NULL,
+    @Asc bit = 1,
+    @SearchText nvarchar(255) = NULL,
+    @Inactive bit = 0,
+    @IsItem bit = 0,
+    @DealerToolsMode bit = 0,
+    @UserName nvarchar(255) = NULL,
+    @InvForecastItem bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @orderBy nvarchar(300) = QUOTENAME(ISNULL(NULLIF(@OrderByField, ''), 'strPartNumber')) + CASE WHEN ISNULL(@Asc, 1) = 1 THEN ' ASC' ELSE ' DESC' END;
+    SELECT CAST(ISNULL(i.[intType], 0) AS int) AS [intType], i.[strPartNumber], ISNULL(i.[strDesc], '') AS [strDesc], CAST(ISNULL(i.[decSumAvail], 0) AS decimal(19,4)) AS [decSumAvail], ISNULL(i.[strBarCode], '') AS [strBarCode], ISNULL(i.[strBarCode2], '') AS [strBarCode2], ISNULL((SELECT TOP 1 v.[strItemCode] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strItemCode] LIKE '%' + @SearchText + '%'), '') AS [strItemCode], ISNULL((SELECT TOP 1 v.[strItemDesc] FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strItemCode] LIKE '%' + @SearchText + '%'), '') AS [strItemDesc]
+    INTO #grid
+    FROM [dbo].[tblInv] i
+    WHERE (ISNULL(@Inactive, 0) = 1 OR ISNULL(i.[bitInactive], 0) = 0)
+      AND (ISNULL(@IsItem, 0) = 0 OR ISNULL(i.[intType], 0) <> 4)
+      AND (@SearchText IS NULL OR @SearchText = '' OR i.[strPartNumber] LIKE '%' + @SearchText + '%' OR i.[strDesc] LIKE '%' + @SearchText + '%'
+           OR i.[strBarCode] LIKE '%' + @SearchText + '%' OR i.[strBarCode2] LIKE '%' + @SearchText + '%'
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvVend] v WHERE v.[strPartNumber] = i.[strPartNumber] AND v.[strItemCode] LIKE '%' + @SearchText + '%'));
+    DECLARE @sql nvarchar(max) = N'SELECT g.* FROM (SELECT t.*, ROW_NUMBER() OVER (ORDER BY ' + @orderBy + N') AS [RowNum] FROM #grid t) g '
+        + N'WHERE g.[RowNum] > (@PageIndex - 1) * @PageSize AND g.[RowNum] <= @PageIndex * @PageSize ORDER BY g.[RowNum]';
+    EXEC sp_executesql @sql, N'@PageIndex int, @PageSize int', @PageIndex = @PageIndex, @PageSize = @PageSize;
+    SELECT CAST(COUNT(*) AS int) AS [TotalRows] FROM #grid;
+END
+GO
+
+-- The inventory master list with its quantities, filtered by category, sub-category and group.
+-- One page (PageIndex from 1) in the order of the column OrderByField names, then TotalRows.
+CREATE PROCEDURE [dbo].[prGetGridInventoryMaster]
+    @PageIndex int = 1,
+    @PageSize int = 50,
+    @OrderByField nvarchar(100) = NULL,
+    @Asc bit = 1,
+    @SearchText nvarchar(255) = NULL,
+    @Inactive bit = 0,
+    @DealerToolsMode bit = 0,
+    @UserName nvarchar(255) = NULL,
+    @InvForecastItem bit = 0,
+    @Category nvarchar(100) = NULL,
+    @SubCategory nvarchar(100) = NULL,
+    @Group nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @orderBy nvarchar(300) = QUOTENAME(ISNULL(NULLIF(@OrderByField, ''), 'strPartNumber')) + CASE WHEN ISNULL(@Asc, 1) = 1 THEN ' ASC' ELSE ' DESC' END;
+    SELECT CAST(ISNULL(i.[intType], 0) AS int) AS [intType], i.[strPartNumber], ISNULL(i.[strDesc], '') AS [strDesc], CAST(ISNULL(i.[decSumAvail], 0) AS decimal(19,4)) AS [decSumAvail], CAST(ISNULL(i.[decSumAlloc], 0) AS decimal(19,4)) AS [decSumAlloc], CAST(ISNULL(i.[decSumOnHand], 0) AS decimal(19,4)) AS [decSumOnHand], CAST(ISNULL(i.[decSumOnOrder], 0) AS decimal(19,4)) AS [decSumOnOrder], CAST(ISNULL(i.[decSumValue], 0) AS decimal(19,4)) AS [decSumValue], CAST(ISNULL(i.[bitInactive], 0) AS bit) AS [bitInactive], CAST(ISNULL(i.[decSumManuf], 0) AS decimal(19,4)) AS [decSumManuf], ISNULL(i.[strCategory], '') AS [strCategory]
+    INTO #grid
+    FROM [dbo].[tblInv] i
+    WHERE (ISNULL(@Inactive, 0) = 1 OR ISNULL(i.[bitInactive], 0) = 0)
+      AND (@Category IS NULL OR @Category = '' OR i.[strCategory] = @Category)
+      AND (@SubCategory IS NULL OR @SubCategory = '' OR i.[strSubCategory] = @SubCategory)
+      AND (@Group IS NULL OR @Group = '' OR i.[strSubCategoryGroup] = @Group)
+      AND (@SearchText IS NULL OR @SearchText = '' OR i.[strPartNumber] LIKE '%' + @SearchText + '%' OR i.[strDesc] LIKE '%' + @SearchText + '%' OR i.[strBarCode] LIKE '%' + @SearchText + '%');
+    DECLARE @sql nvarchar(max) = N'SELECT g.* FROM (SELECT t.*, ROW_NUMBER() OVER (ORDER BY ' + @orderBy + N') AS [RowNum] FROM #grid t) g '
+        + N'WHERE g.[RowNum] > (@PageIndex - 1) * @PageSize AND g.[RowNum] <= @PageIndex * @PageSize ORDER BY g.[RowNum]';
+    EXEC sp_executesql @sql, N'@PageIndex int, @PageSize int', @PageIndex = @PageIndex, @PageSize = @PageSize;
+    SELECT CAST(COUNT(*) AS int) AS [TotalRows] FROM #grid;
+END
+GO
+
+-- Active stock items (no services) for the inventory journals picker.
+-- One page (PageIndex from 1) in the order of the column OrderByField names, then TotalRows.
+CREATE PROCEDURE [dbo].[prGetGridInventoryJournals]
+    @PageIndex int = 1,
+    @PageSize int = 50,
+    @OrderByField nvarchar(100) = NULL,
+    @Asc bit = 1,
+    @SearchText nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @orderBy nvarchar(300) = QUOTENAME(ISNULL(NULLIF(@OrderByField, ''), 'strPartNumber')) + CASE WHEN ISNULL(@Asc, 1) = 1 THEN ' ASC' ELSE ' DESC' END;
+    SELECT i.[strPartNumber], CAST(ISNULL(i.[intType], 0) AS int) AS [intType], ISNULL(i.[strDesc], '') AS [strDesc], CAST(ISNULL(i.[decSumAvail], 0) AS decimal(19,4)) AS [decSumAvail], ISNULL(i.[strBarCode], '') AS [strBarCode], ISNULL(i.[strBarCode2], '') AS [strBarCode2]
+    INTO #grid
+    FROM [dbo].[tblInv] i
+    WHERE ISNULL(i.[bitInactive], 0) = 0 AND ISNULL(i.[intType], 0) <> 4
+      AND (@SearchText IS NULL OR @SearchText = '' OR i.[strPartNumber] LIKE '%' + @SearchText + '%' OR i.[strDesc] LIKE '%' + @SearchText + '%' OR i.[strBarCode] LIKE '%' + @SearchText + '%' OR i.[strBarCode2] LIKE '%' + @SearchText + '%');
+    DECLARE @sql nvarchar(max) = N'SELECT g.* FROM (SELECT t.*, ROW_NUMBER() OVER (ORDER BY ' + @orderBy + N') AS [RowNum] FROM #grid t) g '
+        + N'WHERE g.[RowNum] > (@PageIndex - 1) * @PageSize AND g.[RowNum] <= @PageIndex * @PageSize ORDER BY g.[RowNum]';
+    EXEC sp_executesql @sql, N'@PageIndex int, @PageSize int', @PageIndex = @PageIndex, @PageSize = @PageSize;
+    SELECT CAST(COUNT(*) AS int) AS [TotalRows] FROM #grid;
+END
+GO
+
+-- ===================== Inventory ageing and open values (010 DAL.18) =====================
+-- Value and quantity taken in for an item (at a location, or all) up to the as-at date.
+CREATE PROCEDURE [dbo].[prGetInvAgedValues]
+    @SQPartNumber nvarchar(100),
+    @SQAsAt datetime,
+    @SQLocName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(SUM(ISNULL(d.[decValueIn], 0)) AS decimal(19,4)) AS [decSumValue], CAST(SUM(ISNULL(d.[decQtyIn], 0)) AS decimal(19,4)) AS [decSumQty]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    WHERE d.[strPartNumber] = @SQPartNumber AND t.[dteJournalDate] <= @SQAsAt
+      AND (@SQLocName IS NULL OR @SQLocName = '' OR d.[strLocName] = @SQLocName);
+END
+GO
+
+-- Each receipt of the item up to the as-at date, newest first, for ageing what is on hand.
+CREATE PROCEDURE [dbo].[prGetInvAgedValuesForNewAging]
+    @SQPartNumber nvarchar(100),
+    @SQAsAt datetime,
+    @SQLocName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT t.[dteJournalDate], CAST(ISNULL(d.[decValueIn], 0) AS decimal(19,4)) AS [decValue], CAST(ISNULL(d.[decQtyIn], 0) AS decimal(19,4)) AS [decQty], d.[strLocName]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    WHERE d.[strPartNumber] = @SQPartNumber AND t.[dteJournalDate] <= @SQAsAt AND ISNULL(d.[decQtyIn], 0) > 0
+      AND (@SQLocName IS NULL OR @SQLocName = '' OR d.[strLocName] = @SQLocName)
+    ORDER BY t.[dteJournalDate] DESC;
+END
+GO
+
+-- Value and quantity sent out (sold, issued) up to the as-at date.
+CREATE PROCEDURE [dbo].[prGetInvAgedValuesForNewAgingSalesData]
+    @SQPartNumber nvarchar(100),
+    @SQAsAt datetime,
+    @SQLocName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(SUM(ISNULL(d.[decValueOut], 0)) AS decimal(19,4)) AS [decSumValue], CAST(SUM(ISNULL(d.[decQtyOut], 0)) AS decimal(19,4)) AS [decSumQty]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    WHERE d.[strPartNumber] = @SQPartNumber AND t.[dteJournalDate] <= @SQAsAt
+      AND (@SQLocName IS NULL OR @SQLocName = '' OR d.[strLocName] = @SQLocName);
+END
+GO
+
+-- Date of the latest receipt of the item up to the as-at date.
+CREATE PROCEDURE [dbo].[prGetMaxPurchaseDateForInvAgedValues]
+    @SQPartNumber nvarchar(100),
+    @SQAsAt datetime,
+    @SQLocName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT MAX(t.[dteJournalDate])
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    WHERE d.[strPartNumber] = @SQPartNumber AND t.[dteJournalDate] <= @SQAsAt AND ISNULL(d.[decQtyIn], 0) > 0
+      AND (@SQLocName IS NULL OR @SQLocName = '' OR d.[strLocName] = @SQLocName);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetOpenQtyAndValueFromInvItemAndLocation]
+    @SQPartNumber nvarchar(100),
+    @SQLocName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(SUM(ISNULL([decOpenValue], 0)) AS decimal(19,4)) AS [decOpenValue], CAST(SUM(ISNULL([decOpenQty], 0)) AS decimal(19,4)) AS [decOpenQty]
+    FROM [dbo].[tblInvExt]
+    WHERE [strPartNumber] = @SQPartNumber AND (@SQLocName IS NULL OR @SQLocName = '' OR [strLocName] = @SQLocName);
+END
+GO
+
+-- How many vendor reconciliations give the reason (by its name) as their comment.
+CREATE PROCEDURE [dbo].[prGetVendorReconReasonCount]
+    @lngId bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(COUNT(*) AS int) FROM [dbo].[tblVendorRecon] r
+    INNER JOIN [dbo].[tblVendorReconReasons] x ON x.[strName] = CAST(r.[strComment] AS nvarchar(255))
+    WHERE x.[lngId] = @lngId;
+END
+GO
+
+-- ===================== Home dashboard: sales history series (010 DAL.26, 001 ucDash_Home) =====================
+-- Monthly: Year, Month, Amount over the current year's journals; daily: Year, Month, Amount,
+-- JournalDate between the dates given.
+-- Income: income accounts (type 4), credits as positive.
+CREATE PROCEDURE [dbo].[prGetSalesHistoryIncomeSeriesByMonthly]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(-ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] = 4
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryIncomeSeriesByDaily]
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(-ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] = 4 AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- CostOfSales: the cost-of-sales class.
+CREATE PROCEDURE [dbo].[prGetSalesHistoryCostOfSalesSeriesByMonthly]
+    @SQintAccClass int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccClass] = @SQintAccClass
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryCostOfSalesSeriesByDaily]
+    @SQintAccClass int,
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccClass] = @SQintAccClass AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- Expense: expense accounts (type 5) other than cost of sales, tax and interest (class 42, charted on its own).
+CREATE PROCEDURE [dbo].[prGetSalesHistoryExpenseSeriesByMonthly]
+    @SQintAccClassCOS int,
+    @SQintAccClassTAX int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] = 5 AND ISNULL(a.[intAccClass], 0) NOT IN (@SQintAccClassCOS, @SQintAccClassTAX, 42)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryExpenseSeriesByDaily]
+    @SQintAccClassCOS int,
+    @SQintAccClassTAX int,
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] = 5 AND ISNULL(a.[intAccClass], 0) NOT IN (@SQintAccClassCOS, @SQintAccClassTAX, 42) AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- Interest: the interest class.
+CREATE PROCEDURE [dbo].[prGetSalesHistoryInterestSeriesByMonthly]
+    @SQintAccClass int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccClass] = @SQintAccClass
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryInterestSeriesByDaily]
+    @SQintAccClass int,
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccClass] = @SQintAccClass AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- InterestWithTheExpense: expense accounts (type 5) with interest, less cost of sales and tax.
+CREATE PROCEDURE [dbo].[prGetSalesHistoryInterestWithTheExpenseSeriesByMonthly]
+    @SQintAccClassCOS int,
+    @SQintAccClassTAX int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] = 5 AND ISNULL(a.[intAccClass], 0) NOT IN (@SQintAccClassCOS, @SQintAccClassTAX)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryInterestWithTheExpenseSeriesByDaily]
+    @SQintAccClassCOS int,
+    @SQintAccClassTAX int,
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] = 5 AND ISNULL(a.[intAccClass], 0) NOT IN (@SQintAccClassCOS, @SQintAccClassTAX) AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- Profit: income less all expenses (types 4 and 5).
+CREATE PROCEDURE [dbo].[prGetSalesHistoryProfitSeriesByMonthly]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(-ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] IN (4, 5)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryProfitSeriesByDaily]
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(-ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccType] IN (4, 5) AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- Tax: the tax class.
+CREATE PROCEDURE [dbo].[prGetSalesHistoryTaxSeriesByMonthly]
+    @SQintAccClass int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccClass] = @SQintAccClass
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesHistoryTaxSeriesByDaily]
+    @SQintAccClass int,
+    @FromDate datetime,
+    @ToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(j.[dteJournalDate]) AS [Year], MONTH(j.[dteJournalDate]) AS [Month], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [Amount], CAST(j.[dteJournalDate] AS date) AS [JournalDate]
+    FROM [dbo].[tblJournalEnt] e
+    INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    WHERE a.[intAccClass] = @SQintAccClass AND j.[dteJournalDate] >= @FromDate AND j.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]), CAST(j.[dteJournalDate] AS date)
+    ORDER BY CAST(j.[dteJournalDate] AS date);
+END
+GO
+
+-- ===================== Dashboards: top lists, look-ups, bank balances (010 DAL.26/DAL.27, 001 ucDash_*) =====================
+-- Top customers by this year's sales (the customer's year-to-date purchases).
+CREATE PROCEDURE [dbo].[prGetTopCustomersDataByCurrent]
+    @ViewTop int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) c.[strCustName], ISNULL(NULLIF(c.[strCustDesc], ''), c.[strCustName]) AS [strCustDesc], CAST(ISNULL(c.[decYTDPurch], 0) AS decimal(19,4)) AS [Sales]
+    FROM [dbo].[tblCustomers] c
+    WHERE ISNULL(c.[decYTDPurch], 0) <> 0
+    ORDER BY ISNULL(c.[decYTDPurch], 0) DESC;
+END
+GO
+
+-- Top customers by invoiced sales (less credit notes) from the year start to the as-at date.
+CREATE PROCEDURE [dbo].[prGetTopCustomersDataByAsAt]
+    @ViewTop int,
+    @AsAt datetime,
+    @SQCurrentYrStarts datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) c.[strCustName], ISNULL(NULLIF(c.[strCustDesc], ''), c.[strCustName]) AS [strCustDesc], CAST(SUM(ISNULL(i.[decSubTotal], 0)) AS decimal(19,4)) AS [Sales]
+    FROM [dbo].[tblInvoiceDoc] i
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    WHERE i.[dteJournalDate] >= @SQCurrentYrStarts AND i.[dteJournalDate] < DATEADD(day, 1, @AsAt)
+    GROUP BY c.[strCustName], c.[strCustDesc]
+    HAVING SUM(ISNULL(i.[decSubTotal], 0)) <> 0
+    ORDER BY SUM(ISNULL(i.[decSubTotal], 0)) DESC;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetTopVendorsDataByCurrent]
+    @ViewTop int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) v.[strVendName], ISNULL(NULLIF(v.[strVendDesc], ''), v.[strVendName]) AS [strVendDesc], CAST(ISNULL(v.[decYTDPurch], 0) AS decimal(19,4)) AS [Purchases]
+    FROM [dbo].[tblVendors] v
+    WHERE ISNULL(v.[decYTDPurch], 0) <> 0
+    ORDER BY ISNULL(v.[decYTDPurch], 0) DESC;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetTopVendorsDataByAsAt]
+    @ViewTop int,
+    @AsAt datetime,
+    @SQCurrentYrStarts datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) v.[strVendName], ISNULL(NULLIF(v.[strVendDesc], ''), v.[strVendName]) AS [strVendDesc], CAST(SUM(ISNULL(p.[decSubTotal], 0)) AS decimal(19,4)) AS [Purchases]
+    FROM [dbo].[tblInvoiceDocP] p
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = p.[strVendName]
+    WHERE p.[dteJournalDate] >= @SQCurrentYrStarts AND p.[dteJournalDate] < DATEADD(day, 1, @AsAt)
+    GROUP BY v.[strVendName], v.[strVendDesc]
+    HAVING SUM(ISNULL(p.[decSubTotal], 0)) <> 0
+    ORDER BY SUM(ISNULL(p.[decSubTotal], 0)) DESC;
+END
+GO
+
+-- Top items by this year's sales value / quantity (the item's year-to-date figures).
+CREATE PROCEDURE [dbo].[prGetTopInventoryDataByVauleAndCurrent]
+    @ViewTop int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) [strPartNumber], [strDesc], CAST(ISNULL([decSumAmtSoldYTD], 0) AS decimal(19,4)) AS [Sales]
+    FROM [dbo].[tblInv] WHERE ISNULL([decSumAmtSoldYTD], 0) <> 0
+    ORDER BY ISNULL([decSumAmtSoldYTD], 0) DESC;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetTopInventoryDataByQtyAndCurrent]
+    @ViewTop int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) [strPartNumber], [strDesc], CAST(ISNULL([decSumQtySoldYTD], 0) AS decimal(19,4)) AS [Sales]
+    FROM [dbo].[tblInv] WHERE ISNULL([decSumQtySoldYTD], 0) <> 0
+    ORDER BY ISNULL([decSumQtySoldYTD], 0) DESC;
+END
+GO
+
+-- Top items by sales revenue / quantity sent out up to the as-at date.
+CREATE PROCEDURE [dbo].[prGetTopInventoryDataByVauleAndAsAt]
+    @ViewTop int,
+    @AsAt datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) i.[strPartNumber], i.[strDesc], CAST(SUM(ISNULL(d.[decRevenue], 0)) AS decimal(19,4)) AS [Sales]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE t.[dteJournalDate] < DATEADD(day, 1, @AsAt)
+    GROUP BY i.[strPartNumber], i.[strDesc]
+    HAVING SUM(ISNULL(d.[decRevenue], 0)) <> 0
+    ORDER BY SUM(ISNULL(d.[decRevenue], 0)) DESC;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetTopInventoryDataByQtyAndAsAt]
+    @ViewTop int,
+    @AsAt datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) i.[strPartNumber], i.[strDesc], CAST(SUM(ISNULL(d.[decQtyOut], 0)) AS decimal(19,4)) AS [Sales]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE t.[dteJournalDate] < DATEADD(day, 1, @AsAt) AND ISNULL(d.[decRevenue], 0) <> 0
+    GROUP BY i.[strPartNumber], i.[strDesc]
+    HAVING SUM(ISNULL(d.[decQtyOut], 0)) <> 0
+    ORDER BY SUM(ISNULL(d.[decQtyOut], 0)) DESC;
+END
+GO
+
+-- Top selling items over a period, at one warehouse or all: by value (revenue), quantity, margin.
+CREATE PROCEDURE [dbo].[prGetTopSalesItemByValueData]
+    @IsAllWarehouse bit = 1,
+    @ViewTop int,
+    @SQLocation nvarchar(255) = NULL,
+    @SQStart datetime,
+    @SQEnd datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) i.[strPartNumber], i.[strDesc], CAST(SUM(ISNULL(d.[decRevenue], 0)) AS decimal(19,4)) AS [decValue]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE t.[dteJournalDate] >= @SQStart AND t.[dteJournalDate] < DATEADD(day, 1, @SQEnd)
+      AND (ISNULL(@IsAllWarehouse, 1) = 1 OR d.[strLocName] = @SQLocation)
+    GROUP BY i.[strPartNumber], i.[strDesc]
+    HAVING SUM(ISNULL(d.[decRevenue], 0)) <> 0
+    ORDER BY SUM(ISNULL(d.[decRevenue], 0)) DESC;
+END
+GO
+
+-- By quantity sold up to the as-at date in the sales module's postings.
+CREATE PROCEDURE [dbo].[prGetTopSalesItemByQtyData]
+    @IsAllWarehouse bit = 1,
+    @ViewTop int,
+    @SQLocation nvarchar(255) = NULL,
+    @SQSalesModuleId int,
+    @AsAt datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) i.[strPartNumber], i.[strDesc], CAST(SUM(ISNULL(d.[decQtyOut], 0) - ISNULL(d.[decQtyIn], 0)) AS decimal(19,4)) AS [decQty]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE t.[intModule] = @SQSalesModuleId AND t.[dteJournalDate] < DATEADD(day, 1, @AsAt)
+      AND (ISNULL(@IsAllWarehouse, 1) = 1 OR d.[strLocName] = @SQLocation)
+    GROUP BY i.[strPartNumber], i.[strDesc]
+    HAVING SUM(ISNULL(d.[decQtyOut], 0) - ISNULL(d.[decQtyIn], 0)) <> 0
+    ORDER BY SUM(ISNULL(d.[decQtyOut], 0) - ISNULL(d.[decQtyIn], 0)) DESC;
+END
+GO
+
+-- By margin: revenue less cost of sales.
+CREATE PROCEDURE [dbo].[prGetTopSalesItemByMarginData]
+    @IsAllWarehouse bit = 1,
+    @ViewTop int,
+    @SQLocation nvarchar(255) = NULL,
+    @SQStart datetime,
+    @SQEnd datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT TOP (@ViewTop) i.[strPartNumber], i.[strDesc], CAST(SUM(ISNULL(d.[decRevenue], 0) - ISNULL(d.[decCOGS], 0)) AS decimal(19,4)) AS [Margin]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE t.[dteJournalDate] >= @SQStart AND t.[dteJournalDate] < DATEADD(day, 1, @SQEnd)
+      AND (ISNULL(@IsAllWarehouse, 1) = 1 OR d.[strLocName] = @SQLocation)
+    GROUP BY i.[strPartNumber], i.[strDesc]
+    HAVING SUM(ISNULL(d.[decRevenue], 0)) <> 0
+    ORDER BY SUM(ISNULL(d.[decRevenue], 0) - ISNULL(d.[decCOGS], 0)) DESC;
+END
+GO
+
+-- Look-up lists for the dashboard filters (code first, description second).
+CREATE PROCEDURE [dbo].[prGetCustomerCategoryData]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strCustCategory], [strDesc] FROM [dbo].[tblCustomerCat] WHERE ISNULL([bitInactive], 0) = 0 ORDER BY [strCustCategory];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetVendorCategoryData]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strVendCategory], [strDesc] FROM [dbo].[tblVendorCat] WHERE ISNULL([bitInactive], 0) = 0 ORDER BY [strVendCategory];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetItemCategoryData]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strCategory], [strDesc] FROM [dbo].[tblInvCat] WHERE ISNULL([bitInactive], 0) = 0 ORDER BY [strCategory];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetWarehouseData]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strLocName], [strDesc] FROM [dbo].[tblInvLoc] ORDER BY [strLocName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetItemAccountSets]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strAcctSet], [strDesc], [intGLAsset], [intGLRevenue], [intGLExpCOGS], [intGLVariance], ISNULL([blnService], 0) AS [blnService]
+    FROM [dbo].[tblAccountSets] WHERE ISNULL([blnInactive], 0) = 0 ORDER BY [strAcctSet];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetCustomersData]
+    @IsAllCustomerCategory bit = 1,
+    @SQCustCategory nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strCustName], ISNULL([strCustDesc], '') AS [strCustDesc] FROM [dbo].[tblCustomers]
+    WHERE ISNULL([bitInactive], 0) = 0 AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR [strCustCategory] = @SQCustCategory)
+    ORDER BY [strCustName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetVendorsData]
+    @IsAllVendorCategory bit = 1,
+    @SQVendCategory nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strVendName], ISNULL([strVendDesc], '') AS [strVendDesc] FROM [dbo].[tblVendors]
+    WHERE ISNULL([bitInactive], 0) = 0 AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR [strVendCategory] = @SQVendCategory)
+    ORDER BY [strVendName];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetInventoryItems]
+    @IsAllItemCategory bit = 1,
+    @SQItemCategory nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strPartNumber], [strDesc] FROM [dbo].[tblInv]
+    WHERE ISNULL([bitInactive], 0) = 0 AND (ISNULL(@IsAllItemCategory, 1) = 1 OR [strCategory] = @SQItemCategory)
+    ORDER BY [strPartNumber];
+END
+GO
+
+-- Active items, sorted by description when the company sorts items so.
+CREATE PROCEDURE [dbo].[prGetItemsData]
+    @BPToolsMode bit = 0,
+    @SQUserName nvarchar(255) = NULL,
+    @InvSortDescription bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strPartNumber], [strDesc] FROM [dbo].[tblInv]
+    WHERE ISNULL([bitInactive], 0) = 0
+    ORDER BY CASE WHEN ISNULL(@InvSortDescription, 0) = 1 THEN [strDesc] ELSE [strPartNumber] END, [strPartNumber];
+END
+GO
+
+-- Balances of the bank (class 2) or cash (class 1) accounts, or both; zero balances left out when suppressed.
+CREATE PROCEDURE [dbo].[prGetBankBalancesDataByBankOrCash]
+    @IsBankBalanceSupress bit = 0,
+    @Option int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber], [strDesc] AS [AccountName], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [Balance]
+    FROM [dbo].[tblAccounts]
+    WHERE [intAccClass] = @Option AND ISNULL([bitInactive], 0) = 0 AND (ISNULL(@IsBankBalanceSupress, 0) = 0 OR ISNULL([decBalance], 0) <> 0)
+    ORDER BY [intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetBankBalancesDataByBoth]
+    @IsBankBalanceSupress bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber], [strDesc] AS [AccountName], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [Balance]
+    FROM [dbo].[tblAccounts]
+    WHERE [intAccClass] IN (1, 2) AND ISNULL([bitInactive], 0) = 0 AND (ISNULL(@IsBankBalanceSupress, 0) = 0 OR ISNULL([decBalance], 0) <> 0)
+    ORDER BY [intGLNumber];
+END
+GO
+
+-- ===================== Dashboards: receivables, payables, sales and purchases (010 DAL.26/DAL.27, 001 ucDash_*) =====================
+-- What each customer owed at @ToDate per open item (the item's own amount and what was set
+-- against it, tblCustTransDT), with category, terms and the month it falls in.
+CREATE PROCEDURE [dbo].[prGetReceivableData]
+    @IsAllCustomerCategory bit = 1,
+    @CustCategory nvarchar(100) = NULL,
+    @ToDate datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL(c.[strCustCategory], '') AS [CustCate], c.[strCustName] AS [CustName], ISNULL(c.[strTerm], '') AS [Term],
+        t.[dteJournalDate] AS [JournalDate], t.[dteDueDate] AS [DueDate], CAST(SUM(d.[decAmount]) AS decimal(19,4)) AS [Amount],
+        YEAR(t.[dteJournalDate]) AS [Year], MONTH(t.[dteJournalDate]) AS [Month],
+        CAST(MONTH(t.[dteJournalDate]) AS nvarchar(2)) + '-' + CAST(YEAR(t.[dteJournalDate]) AS nvarchar(4)) AS [Month-Year]
+    FROM [dbo].[tblCustTrans] t
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = t.[strCustName]
+    INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID] AND ISNULL(d.[bitReversed], 0) = 0 AND d.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    WHERE t.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+    GROUP BY c.[strCustCategory], c.[strCustName], c.[strTerm], t.[lngCustTrID], t.[dteJournalDate], t.[dteDueDate]
+    HAVING SUM(d.[decAmount]) <> 0
+    ORDER BY c.[strCustCategory], c.[strCustName], t.[dteJournalDate];
+END
+GO
+
+-- The same for the month that ends at @ToDate: items dated in that month only.
+CREATE PROCEDURE [dbo].[prGetReceivableMonthData]
+    @IsAllCustomerCategory bit = 1,
+    @CustCategory nvarchar(100) = NULL,
+    @ToDate datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #r ([CustCate] nvarchar(100), [CustName] nvarchar(255), [Term] nvarchar(100), [JournalDate] datetime, [DueDate] datetime, [Amount] decimal(19,4), [Year] int, [Month] int, [Month-Year] nvarchar(10));
+    INSERT INTO #r EXEC [dbo].[prGetReceivableData] @IsAllCustomerCategory, @CustCategory, @ToDate, @SQUserName;
+    SELECT * FROM #r WHERE [Year] = YEAR(@ToDate) AND [Month] = MONTH(@ToDate) ORDER BY [CustCate], [CustName], [JournalDate];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetPayableData]
+    @IsAllVendorCategory bit = 1,
+    @VendCategory nvarchar(100) = NULL,
+    @ToDate datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL(v.[strVendCategory], '') AS [VendCate], v.[strVendName] AS [VendName], ISNULL(v.[strTerm], '') AS [Term],
+        t.[dteJournalDate] AS [JournalDate], t.[dteDueDate] AS [DueDate], CAST(SUM(d.[decAmount]) AS decimal(19,4)) AS [Amount],
+        YEAR(t.[dteJournalDate]) AS [Year], MONTH(t.[dteJournalDate]) AS [Month],
+        CAST(MONTH(t.[dteJournalDate]) AS nvarchar(2)) + '-' + CAST(YEAR(t.[dteJournalDate]) AS nvarchar(4)) AS [Month-Year]
+    FROM [dbo].[tblVendTrans] t
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = t.[strVendName]
+    INNER JOIN [dbo].[tblVendTransDT] d ON d.[lngVendTrID] = t.[lngVendTrID] AND ISNULL(d.[bitReversed], 0) = 0 AND d.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+    WHERE t.[dteJournalDate] < DATEADD(day, 1, @ToDate)
+      AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @VendCategory)
+    GROUP BY v.[strVendCategory], v.[strVendName], v.[strTerm], t.[lngVendTrID], t.[dteJournalDate], t.[dteDueDate]
+    HAVING SUM(d.[decAmount]) <> 0
+    ORDER BY v.[strVendCategory], v.[strVendName], t.[dteJournalDate];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetPayableMonthData]
+    @IsAllVendorCategory bit = 1,
+    @VendCategory nvarchar(100) = NULL,
+    @ToDate datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #p ([VendCate] nvarchar(100), [VendName] nvarchar(255), [Term] nvarchar(100), [JournalDate] datetime, [DueDate] datetime, [Amount] decimal(19,4), [Year] int, [Month] int, [Month-Year] nvarchar(10));
+    INSERT INTO #p EXEC [dbo].[prGetPayableData] @IsAllVendorCategory, @VendCategory, @ToDate, @SQUserName;
+    SELECT * FROM #p WHERE [Year] = YEAR(@ToDate) AND [Month] = MONTH(@ToDate) ORDER BY [VendCate], [VendName], [JournalDate];
+END
+GO
+
+-- Customers' open items dated (document date) or falling due (due date) from @FromDate on.
+CREATE PROCEDURE [dbo].[prGetDueBalancesDataDocumentDate]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(100) = NULL,
+    @FromDate datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL(c.[strCustCategory], '') AS [CustCate], c.[strCustName] AS [CustName], ISNULL(c.[strTerm], '') AS [Term],
+        t.[dteJournalDate] AS [JournalDate], t.[dteDueDate] AS [DueDate], CAST(SUM(d.[decAmount]) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblCustTrans] t
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = t.[strCustName]
+    INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID] AND ISNULL(d.[bitReversed], 0) = 0
+    WHERE t.[dteJournalDate] >= @FromDate
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+      AND (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+    GROUP BY c.[strCustCategory], c.[strCustName], c.[strTerm], t.[lngCustTrID], t.[dteJournalDate], t.[dteDueDate]
+    HAVING SUM(d.[decAmount]) <> 0
+    ORDER BY t.[dteJournalDate];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetDueBalancesDataDueDate]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(100) = NULL,
+    @FromDate datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL(c.[strCustCategory], '') AS [CustCate], c.[strCustName] AS [CustName], ISNULL(c.[strTerm], '') AS [Term],
+        t.[dteJournalDate] AS [JournalDate], t.[dteDueDate] AS [DueDate], CAST(SUM(d.[decAmount]) AS decimal(19,4)) AS [Amount]
+    FROM [dbo].[tblCustTrans] t
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = t.[strCustName]
+    INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID] AND ISNULL(d.[bitReversed], 0) = 0
+    WHERE ISNULL(t.[dteDueDate], t.[dteJournalDate]) >= @FromDate
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+      AND (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+    GROUP BY c.[strCustCategory], c.[strCustName], c.[strTerm], t.[lngCustTrID], t.[dteJournalDate], t.[dteDueDate]
+    HAVING SUM(d.[decAmount]) <> 0
+    ORDER BY ISNULL(t.[dteDueDate], t.[dteJournalDate]);
+END
+GO
+
+-- Invoice lines in the period with revenue, cost and gross profit.
+CREATE PROCEDURE [dbo].[prGetSalesData]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(100) = NULL,
+    @SalesJournalStartDate datetime,
+    @SalesJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[strCustName] AS [CustomerNumber], c.[strCustDesc] AS [CustomerName], c.[strCustCategory] AS [CustomerCategory], i.[strInvDocID] AS [Document#],
+        i.[dteJournalDate] AS [TransactionDate], i.[dteRequired] AS [RequiredDate], d.[strPartNumber] AS [ItemCode], d.[strPartDesc] AS [ItemDescription_Line],
+        CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [Qty], CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [Revenue], CAST(ISNULL(d.[decCOGS], 0) AS decimal(19,4)) AS [Cost],
+        CAST(ISNULL(d.[decLineTotExc], 0) - ISNULL(d.[decCOGS], 0) AS decimal(19,4)) AS [Profit],
+        CAST(CASE WHEN ISNULL(d.[decLineTotExc], 0) = 0 THEN 0 ELSE (ISNULL(d.[decLineTotExc], 0) - ISNULL(d.[decCOGS], 0)) * 100 / d.[decLineTotExc] END AS decimal(19,4)) AS [GPMargin]
+    FROM [dbo].[tblInvoiceDoc] i
+    INNER JOIN [dbo].[tblInvoiceDocDT] d ON d.[strInvDocID] = i.[strInvDocID]
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    WHERE i.[dteJournalDate] >= @SalesJournalStartDate AND i.[dteJournalDate] < DATEADD(day, 1, @SalesJournalEndDate)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+      AND (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+    ORDER BY i.[dteJournalDate], i.[strInvDocID], d.[intLineNo];
+END
+GO
+
+CREATE PROCEDURE [dbo].[prGetSalesMixData]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @IsAllItemCategory bit = 1,
+    @ItemCategory nvarchar(100) = NULL,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(100) = NULL,
+    @SalesJournalStartDate datetime,
+    @SalesJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[strCustName] AS [CustomerNumber], c.[strCustDesc] AS [CustomerName], c.[strCustCategory] AS [CustomerCategory], i.[strInvDocID] AS [Document#],
+        i.[dteJournalDate] AS [TransactionDate], i.[dteRequired] AS [RequiredDate], inv.[strCategory] AS [ItemCategory], d.[strPartNumber] AS [ItemCode],
+        d.[strPartDesc] AS [ItemDescription_Line], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [Qty], CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [Revenue],
+        CAST(ISNULL(d.[decCOGS], 0) AS decimal(19,4)) AS [Cost]
+    FROM [dbo].[tblInvoiceDoc] i
+    INNER JOIN [dbo].[tblInvoiceDocDT] d ON d.[strInvDocID] = i.[strInvDocID]
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    LEFT JOIN [dbo].[tblInv] inv ON inv.[strPartNumber] = d.[strPartNumber]
+    WHERE i.[dteJournalDate] >= @SalesJournalStartDate AND i.[dteJournalDate] < DATEADD(day, 1, @SalesJournalEndDate)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+      AND (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+      AND (ISNULL(@IsAllItemCategory, 1) = 1 OR inv.[strCategory] = @ItemCategory)
+    ORDER BY i.[dteJournalDate], i.[strInvDocID], d.[intLineNo];
+END
+GO
+
+-- Open sales order lines (intDocType 1) required in the period, with what is still to deliver.
+CREATE PROCEDURE [dbo].[prGetAROpenOrdersData]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(100) = NULL,
+    @SORequiredStartDate datetime,
+    @SORequiredEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[strCustName] AS [CustomerNumber], c.[strCustDesc] AS [CustomerName], c.[strCustCategory] AS [CustomerCategory], o.[strOrdDocID] AS [OrderID],
+        o.[dteJournalDate] AS [JournalDate], o.[dteRequired] AS [RequiredDate], d.[strPartNumber] AS [ItemNo], d.[strPartDesc] AS [ItemDesc],
+        CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [Qty], CAST(ISNULL(d.[decQtyRemaining], 0) AS decimal(19,4)) AS [OpenQty],
+        CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [Total], CAST(ISNULL(d.[decQtyRemaining], 0) * ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [OpenValue],
+        CAST(ISNULL(inv.[decSumOnHand], 0) AS decimal(19,4)) AS [OnHand]
+    FROM [dbo].[tblOrderDoc] o
+    INNER JOIN [dbo].[tblOrderDocDT] d ON d.[strOrdDocID] = o.[strOrdDocID]
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = o.[strCustName]
+    LEFT JOIN [dbo].[tblInv] inv ON inv.[strPartNumber] = d.[strPartNumber]
+    WHERE o.[intDocType] = 1 AND ISNULL(o.[bitCleared], 0) = 0 AND ISNULL(d.[decQtyRemaining], 0) <> 0
+      AND o.[dteRequired] >= @SORequiredStartDate AND o.[dteRequired] < DATEADD(day, 1, @SORequiredEndDate)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+      AND (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+    ORDER BY o.[dteRequired], o.[strOrdDocID], d.[intLineNo];
+END
+GO
+
+-- Open sales quotes (intDocType 2) dated in the period.
+CREATE PROCEDURE [dbo].[prGetAROpenQuotesData]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @SOQuotesCustName nvarchar(255) = NULL,
+    @SOQuotesCustCategory nvarchar(100) = NULL,
+    @SOQuotesStartDate datetime,
+    @SOQuotesEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[strCustName] AS [CustomerNumber], c.[strCustDesc] AS [CustomerName], c.[strCustCategory] AS [CustomerCategory], o.[strOrdDocID] AS [DocNo],
+        o.[dteJournalDate] AS [TransDate], o.[dteRequired] AS [RequiredDate], o.[strCurrency] AS [Currency],
+        CAST(ISNULL(o.[decSubTotal], 0) AS decimal(19,4)) AS [Total_Excl], CAST(ISNULL(o.[decVAT], 0) AS decimal(19,4)) AS [VAT], CAST(ISNULL(o.[decTotal], 0) AS decimal(19,4)) AS [Total]
+    FROM [dbo].[tblOrderDoc] o
+    INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = o.[strCustName]
+    WHERE o.[intDocType] = 2 AND ISNULL(o.[bitCleared], 0) = 0
+      AND o.[dteJournalDate] >= @SOQuotesStartDate AND o.[dteJournalDate] < DATEADD(day, 1, @SOQuotesEndDate)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @SOQuotesCustCategory)
+      AND (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @SOQuotesCustName)
+    ORDER BY o.[dteJournalDate], o.[strOrdDocID];
+END
+GO
+
+-- Open purchase order lines (intDocType 1) required in the period.
+CREATE PROCEDURE [dbo].[prGetAPOpenOrdersData]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @VendName nvarchar(255) = NULL,
+    @VendCategory nvarchar(100) = NULL,
+    @PORequiredStartDate datetime,
+    @PORequiredEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.[strVendName] AS [VendorNumber], v.[strVendDesc] AS [VendorName], v.[strVendCategory] AS [VendorCategory], o.[strOrdPDocID] AS [OrderID],
+        o.[dteJournalDate] AS [JournalDate], o.[dteRequired] AS [RequiredDate], d.[strPartNumber] AS [ItemNo], d.[strPartDesc] AS [ItemDesc], d.[strBuyUnit] AS [BuyUnit],
+        CAST(ISNULL(d.[decBuyQty], 0) AS decimal(19,4)) AS [BuyQty], CAST(ISNULL(d.[decBuyQty], 0) * ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [BuyValue],
+        CAST(ISNULL(d.[decBuyQtyRemain], 0) AS decimal(19,4)) AS [QtyRemaining], CAST(ISNULL(d.[decBuyQtyRemain], 0) * ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [ValueRemaining],
+        CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [LineValue]
+    FROM [dbo].[tblOrderDocP] o
+    INNER JOIN [dbo].[tblOrderDocPDT] d ON d.[strOrdPDocID] = o.[strOrdPDocID]
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = o.[strVendName]
+    WHERE o.[intDocType] = 1 AND ISNULL(o.[bitCleared], 0) = 0 AND ISNULL(d.[decBuyQtyRemain], 0) <> 0
+      AND o.[dteRequired] >= @PORequiredStartDate AND o.[dteRequired] < DATEADD(day, 1, @PORequiredEndDate)
+      AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @VendCategory)
+      AND (ISNULL(@IsAllVendor, 1) = 1 OR v.[strVendName] = @VendName)
+    ORDER BY o.[dteRequired], o.[strOrdPDocID], d.[intLineNo];
+END
+GO
+
+-- Open purchase quotes (intDocType 2) dated in the period.
+CREATE PROCEDURE [dbo].[prGetAPOpenQuotesData]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @POQuotesVendName nvarchar(255) = NULL,
+    @POQuotesVendCategory nvarchar(100) = NULL,
+    @POQuotesStartDate datetime,
+    @POQuotesEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.[strVendName] AS [VendorNumber], v.[strVendDesc] AS [VendorName], v.[strVendCategory] AS [VendorCategory], o.[strOrdPDocID] AS [DocID],
+        o.[dteJournalDate] AS [JournalDate], o.[dteRequired] AS [RequiredDate], d.[strPartNumber] AS [ItemName], d.[strPartDesc] AS [ItemDesc], d.[strBuyUnit] AS [BuyUnit],
+        CAST(ISNULL(d.[decBuyQty], 0) AS decimal(19,4)) AS [BuyQty], CAST(ISNULL(d.[decBuyQty], 0) * ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [BuyValue],
+        CAST(ISNULL(d.[decBuyQtyRemain], 0) AS decimal(19,4)) AS [QtyRemaining], CAST(ISNULL(d.[decBuyQtyRemain], 0) * ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [ValueRemaining],
+        CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [LineValue]
+    FROM [dbo].[tblOrderDocP] o
+    INNER JOIN [dbo].[tblOrderDocPDT] d ON d.[strOrdPDocID] = o.[strOrdPDocID]
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = o.[strVendName]
+    WHERE o.[intDocType] = 2 AND ISNULL(o.[bitCleared], 0) = 0
+      AND o.[dteJournalDate] >= @POQuotesStartDate AND o.[dteJournalDate] < DATEADD(day, 1, @POQuotesEndDate)
+      AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @POQuotesVendCategory)
+      AND (ISNULL(@IsAllVendor, 1) = 1 OR v.[strVendName] = @POQuotesVendName)
+    ORDER BY o.[dteJournalDate], o.[strOrdPDocID], d.[intLineNo];
+END
+GO
+
+-- Purchase invoice lines in the period.
+CREATE PROCEDURE [dbo].[prGetPurchasesData]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @VendName nvarchar(255) = NULL,
+    @VendCategory nvarchar(100) = NULL,
+    @PurJournalStartDate datetime,
+    @PurJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.[strVendName] AS [VendorNumber], v.[strVendDesc] AS [VendorName], v.[strVendCategory] AS [VendorCategory], p.[strInvPDocID] AS [Document#],
+        p.[dteJournalDate] AS [TransactionDate], p.[dteRequired] AS [OrderRequiredDate], d.[strPartNumber] AS [ItemCode], d.[strPartDesc] AS [ItemDescription_Line],
+        inv.[strBuyUnit] AS [ItemUnit], CAST(ISNULL(d.[decBuyQty], 0) AS decimal(19,4)) AS [OriginalInvoiceQty], CAST(ISNULL(inv.[decCostOnPO], 0) AS decimal(19,4)) AS [DefaultItemCost],
+        CAST(ISNULL(inv.[decStandardCost], 0) AS decimal(19,4)) AS [StandardCost], CAST(ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [Price],
+        CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [LineTotExcl], CAST(ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)) AS [LineTotTax],
+        CAST(ISNULL(d.[decLineTotExc], 0) + ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)) AS [LineTotIncl]
+    FROM [dbo].[tblInvoiceDocP] p
+    INNER JOIN [dbo].[tblInvoiceDocPDT] d ON d.[strInvPDocID] = p.[strInvPDocID]
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = p.[strVendName]
+    LEFT JOIN [dbo].[tblInv] inv ON inv.[strPartNumber] = d.[strPartNumber]
+    WHERE p.[dteJournalDate] >= @PurJournalStartDate AND p.[dteJournalDate] < DATEADD(day, 1, @PurJournalEndDate)
+      AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @VendCategory)
+      AND (ISNULL(@IsAllVendor, 1) = 1 OR v.[strVendName] = @VendName)
+    ORDER BY p.[dteJournalDate], p.[strInvPDocID], d.[intLineNo];
+END
+GO
+
+-- Purchase invoice lines in the period with the item's category.
+CREATE PROCEDURE [dbo].[prGetPurchasesMixData]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @VendName nvarchar(255) = NULL,
+    @VendCategory nvarchar(100) = NULL,
+    @IsAllItemCategory bit = 1,
+    @ItemCategory nvarchar(100) = NULL,
+    @PurJournalStartDate datetime,
+    @PurJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.[strVendName] AS [VendorNumber], v.[strVendDesc] AS [VendorName], v.[strVendCategory] AS [VendorCategory], p.[strInvPDocID] AS [Document#],
+        p.[dteJournalDate] AS [TransactionDate], p.[dteRequired] AS [OrderRequiredDate], ISNULL(inv.[strCategory], '') AS [ItemCategory], d.[strPartNumber] AS [ItemCode],
+        d.[strPartDesc] AS [ItemDescription_Line], CAST(ISNULL(d.[decBuyQty], 0) AS decimal(19,4)) AS [OriginalInvoiceQty], inv.[strBuyUnit] AS [ItemUnit],
+        CAST(ISNULL(d.[decLineTotExc], 0) AS decimal(19,4)) AS [LineTotExcl]
+    FROM [dbo].[tblInvoiceDocP] p
+    INNER JOIN [dbo].[tblInvoiceDocPDT] d ON d.[strInvPDocID] = p.[strInvPDocID]
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = p.[strVendName]
+    LEFT JOIN [dbo].[tblInv] inv ON inv.[strPartNumber] = d.[strPartNumber]
+    WHERE p.[dteJournalDate] >= @PurJournalStartDate AND p.[dteJournalDate] < DATEADD(day, 1, @PurJournalEndDate)
+      AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @VendCategory)
+      AND (ISNULL(@IsAllVendor, 1) = 1 OR v.[strVendName] = @VendName)
+      AND (ISNULL(@IsAllItemCategory, 1) = 1 OR inv.[strCategory] = @ItemCategory)
+    ORDER BY p.[dteJournalDate], p.[strInvPDocID], d.[intLineNo];
+END
+GO
+
+-- Purchases per item category and day in the period, with each category's running total.
+CREATE PROCEDURE [dbo].[prGetPurchaseMixDataCurrentWeekOrCustom]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @VendName nvarchar(255) = NULL,
+    @VendCategory nvarchar(100) = NULL,
+    @IsAllItemCategory bit = 1,
+    @ItemCategory nvarchar(100) = NULL,
+    @PurJournalStartDate datetime,
+    @PurJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    WITH x AS (
+        SELECT ISNULL(inv.[strCategory], '') AS [ItemCategory], CAST(p.[dteJournalDate] AS date) AS [TransactionDate], SUM(ISNULL(d.[decLineTotExc], 0)) AS [LineTotExcl]
+        FROM [dbo].[tblInvoiceDocP] p
+        INNER JOIN [dbo].[tblInvoiceDocPDT] d ON d.[strInvPDocID] = p.[strInvPDocID]
+        INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = p.[strVendName]
+        LEFT JOIN [dbo].[tblInv] inv ON inv.[strPartNumber] = d.[strPartNumber]
+        WHERE p.[dteJournalDate] >= @PurJournalStartDate AND p.[dteJournalDate] < DATEADD(day, 1, @PurJournalEndDate)
+          AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @VendCategory)
+          AND (ISNULL(@IsAllVendor, 1) = 1 OR v.[strVendName] = @VendName)
+          AND (ISNULL(@IsAllItemCategory, 1) = 1 OR inv.[strCategory] = @ItemCategory)
+        GROUP BY ISNULL(inv.[strCategory], ''), CAST(p.[dteJournalDate] AS date))
+    SELECT [ItemCategory], [TransactionDate], YEAR([TransactionDate]) AS [YearPart], MONTH([TransactionDate]) AS [MonthPart],
+        CAST([LineTotExcl] AS decimal(19,4)) AS [LineTotExcl],
+        CAST(SUM([LineTotExcl]) OVER (PARTITION BY [ItemCategory] ORDER BY [TransactionDate] ROWS UNBOUNDED PRECEDING) AS decimal(19,4)) AS [RunningTotal]
+    FROM x ORDER BY [ItemCategory], [TransactionDate];
+END
+GO
+
+-- The same for the current month's view.
+CREATE PROCEDURE [dbo].[prGetPurchaseMixDataCurrentMonth]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @VendName nvarchar(255) = NULL,
+    @VendCategory nvarchar(100) = NULL,
+    @IsAllItemCategory bit = 1,
+    @ItemCategory nvarchar(100) = NULL,
+    @PurJournalStartDate datetime,
+    @PurJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[prGetPurchaseMixDataCurrentWeekOrCustom] @IsAllVendorCategory, @IsAllVendor, @VendName, @VendCategory, @IsAllItemCategory, @ItemCategory, @PurJournalStartDate, @PurJournalEndDate;
+END
+GO
+
+-- Purchases in the period per item category, from vendors new in the "since" period and from the others.
+CREATE PROCEDURE [dbo].[prGetPurchaseComparisonData]
+    @IsAllVendorCategory bit = 1,
+    @IsAllVendor bit = 1,
+    @VendName nvarchar(255) = NULL,
+    @VendCategory nvarchar(100) = NULL,
+    @StartDate datetime,
+    @EndDate datetime,
+    @SinceStartDate datetime,
+    @SinceEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL(inv.[strCategory], '') AS [ItemCategory],
+        CAST(SUM(CASE WHEN v.[dteSince] >= @SinceStartDate AND v.[dteSince] < DATEADD(day, 1, @SinceEndDate) THEN 0 ELSE ISNULL(d.[decLineTotExc], 0) END) AS decimal(19,4)) AS [OldVendor],
+        CAST(SUM(CASE WHEN v.[dteSince] >= @SinceStartDate AND v.[dteSince] < DATEADD(day, 1, @SinceEndDate) THEN ISNULL(d.[decLineTotExc], 0) ELSE 0 END) AS decimal(19,4)) AS [NewVendor]
+    FROM [dbo].[tblInvoiceDocP] p
+    INNER JOIN [dbo].[tblInvoiceDocPDT] d ON d.[strInvPDocID] = p.[strInvPDocID]
+    INNER JOIN [dbo].[tblVendors] v ON v.[strVendName] = p.[strVendName]
+    LEFT JOIN [dbo].[tblInv] inv ON inv.[strPartNumber] = d.[strPartNumber]
+    WHERE p.[dteJournalDate] >= @StartDate AND p.[dteJournalDate] < DATEADD(day, 1, @EndDate)
+      AND (ISNULL(@IsAllVendorCategory, 1) = 1 OR v.[strVendCategory] = @VendCategory)
+      AND (ISNULL(@IsAllVendor, 1) = 1 OR v.[strVendName] = @VendName)
+    GROUP BY ISNULL(inv.[strCategory], '')
+    ORDER BY ISNULL(inv.[strCategory], '');
+END
+GO
+
+-- Per item over the period: bought (quantity, average cost, total) and sold (quantity, average
+-- price, revenue), the cost of what was sold (Value) and the profit.
+CREATE PROCEDURE [dbo].[prGetItemSalesReportData]
+    @IsAllItemCategory bit = 1,
+    @IsAllItem bit = 1,
+    @SQPartNumber nvarchar(100) = NULL,
+    @SQPartCategory nvarchar(100) = NULL,
+    @IsAllWarehouse bit = 1,
+    @SQWarehouse nvarchar(255) = NULL,
+    @SQStart datetime,
+    @SQEnd datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT i.[strPartNumber] AS [ItemNumber], i.[strDesc] AS [ItemDescription],
+        CAST(SUM(ISNULL(d.[decQtyIn], 0)) AS decimal(19,4)) AS [Purchase_BuyQty],
+        CAST(CASE WHEN SUM(ISNULL(d.[decQtyIn], 0)) = 0 THEN 0 ELSE SUM(ISNULL(d.[decValueIn], 0)) / SUM(ISNULL(d.[decQtyIn], 0)) END AS decimal(19,4)) AS [Purchase_AvgUnitCost],
+        CAST(SUM(ISNULL(d.[decValueIn], 0)) AS decimal(19,4)) AS [TotalPurchases],
+        CAST(SUM(ISNULL(d.[decQtyOut], 0)) AS decimal(19,4)) AS [Sale_Qty],
+        CAST(CASE WHEN SUM(ISNULL(d.[decQtyOut], 0)) = 0 THEN 0 ELSE SUM(ISNULL(d.[decRevenue], 0)) / SUM(ISNULL(d.[decQtyOut], 0)) END AS decimal(19,4)) AS [Sale_AvgPrice],
+        CAST(SUM(ISNULL(d.[decRevenue], 0)) AS decimal(19,4)) AS [TotalSales],
+        CAST(SUM(ISNULL(d.[decCOGS], 0)) AS decimal(19,4)) AS [Value],
+        CAST(SUM(ISNULL(d.[decRevenue], 0)) AS decimal(19,4)) AS [Revenue],
+        CAST(SUM(ISNULL(d.[decRevenue], 0)) - SUM(ISNULL(d.[decCOGS], 0)) AS decimal(19,4)) AS [PROFIT]
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE t.[dteJournalDate] >= @SQStart AND t.[dteJournalDate] < DATEADD(day, 1, @SQEnd)
+      AND (ISNULL(@IsAllItemCategory, 1) = 1 OR i.[strCategory] = @SQPartCategory)
+      AND (ISNULL(@IsAllItem, 1) = 1 OR i.[strPartNumber] = @SQPartNumber)
+      AND (ISNULL(@IsAllWarehouse, 1) = 1 OR d.[strLocName] = @SQWarehouse)
+    GROUP BY i.[strPartNumber], i.[strDesc]
+    ORDER BY i.[strPartNumber];
+END
+GO
+
+-- Stock position per item (one warehouse or all): on hand, on sales orders, on purchase orders,
+-- the re-order point and what to order to reach it.
+CREATE PROCEDURE [dbo].[prGetItemQuantityData]
+    @IsAllWarehouse bit = 1,
+    @SQWarehouse nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    WITH q AS (
+        SELECT e.[strPartNumber], SUM(ISNULL(e.[decOnHand], 0)) AS [OnHand], SUM(ISNULL(e.[decAlloc], 0)) AS [SalesOrder],
+            SUM(ISNULL(e.[decOnOrder], 0)) AS [PurchaseOrder], SUM(ISNULL(e.[intReorderPoint], 0)) AS [ReOrder]
+        FROM [dbo].[tblInvExt] e
+        WHERE ISNULL(@IsAllWarehouse, 1) = 1 OR e.[strLocName] = @SQWarehouse
+        GROUP BY e.[strPartNumber])
+    SELECT i.[strPartNumber] AS [ItemNo], i.[strDesc] AS [ItemDesc],
+        CAST(CASE WHEN q.[ReOrder] - (q.[OnHand] - q.[SalesOrder] + q.[PurchaseOrder]) > 0 THEN q.[ReOrder] - (q.[OnHand] - q.[SalesOrder] + q.[PurchaseOrder]) ELSE 0 END AS decimal(19,4)) AS [ToOrder],
+        CAST(q.[ReOrder] AS decimal(19,4)) AS [ReOrder], CAST(q.[OnHand] AS decimal(19,4)) AS [OnHand],
+        CAST(q.[SalesOrder] AS decimal(19,4)) AS [SalesOrder], CAST(q.[PurchaseOrder] AS decimal(19,4)) AS [PurchaseOrder]
+    FROM q INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = q.[strPartNumber]
+    WHERE ISNULL(i.[bitInactive], 0) = 0 AND ISNULL(i.[intType], 0) <> 4
+    ORDER BY i.[strPartNumber];
+END
+GO
+
+-- Documents per user in the period: how many and their value, per kind of document.
+CREATE PROCEDURE [dbo].[prGetUserPerformanceData]
+    @StartDate datetime,
+    @EndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @e datetime = DATEADD(day, 1, @EndDate);
+    SELECT u.[strUserName] AS [UserName],
+        (SELECT COUNT(*) FROM [dbo].[tblOrderDoc] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 2 AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [SalesQuotesQty],
+        (SELECT CAST(ISNULL(SUM(o.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblOrderDoc] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 2 AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [SalesQuotesValue],
+        (SELECT COUNT(*) FROM [dbo].[tblOrderDoc] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 1 AND o.[strOrdDocID] NOT LIKE 'CR%' AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [SalesOrdersQty],
+        (SELECT CAST(ISNULL(SUM(o.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblOrderDoc] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 1 AND o.[strOrdDocID] NOT LIKE 'CR%' AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [SalesOrdersValue],
+        (SELECT COUNT(*) FROM [dbo].[tblOrderDoc] o WHERE o.[strUserName] = u.[strUserName] AND o.[strOrdDocID] LIKE 'CR%' AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [CreditRequestQty],
+        (SELECT CAST(ISNULL(SUM(o.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblOrderDoc] o WHERE o.[strUserName] = u.[strUserName] AND o.[strOrdDocID] LIKE 'CR%' AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [CreditRequestValue],
+        (SELECT COUNT(*) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strUserName] = u.[strUserName] AND ISNULL(i.[decSubTotal], 0) >= 0 AND i.[dteJournalDate] >= @StartDate AND i.[dteJournalDate] < @e) AS [SalesInvoicesQty],
+        (SELECT CAST(ISNULL(SUM(i.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strUserName] = u.[strUserName] AND ISNULL(i.[decSubTotal], 0) >= 0 AND i.[dteJournalDate] >= @StartDate AND i.[dteJournalDate] < @e) AS [SalesInvoicesValue],
+        (SELECT COUNT(*) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strUserName] = u.[strUserName] AND ISNULL(i.[decSubTotal], 0) < 0 AND i.[dteJournalDate] >= @StartDate AND i.[dteJournalDate] < @e) AS [CreditNoteQty],
+        (SELECT CAST(ISNULL(-SUM(i.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strUserName] = u.[strUserName] AND ISNULL(i.[decSubTotal], 0) < 0 AND i.[dteJournalDate] >= @StartDate AND i.[dteJournalDate] < @e) AS [CreditNoteValue],
+        (SELECT COUNT(*) FROM [dbo].[tblOrderDocP] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 2 AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [PurchaseQuoteQty],
+        (SELECT CAST(ISNULL(SUM(o.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblOrderDocP] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 2 AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [PurchaseQuoteValue],
+        (SELECT COUNT(*) FROM [dbo].[tblOrderDocP] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 1 AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [PurchaseOrderQty],
+        (SELECT CAST(ISNULL(SUM(o.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblOrderDocP] o WHERE o.[strUserName] = u.[strUserName] AND o.[intDocType] = 1 AND o.[dteJournalDate] >= @StartDate AND o.[dteJournalDate] < @e) AS [PurchaseOrderValue],
+        (SELECT COUNT(*) FROM [dbo].[tblInvoiceDocP] p WHERE p.[strUserName] = u.[strUserName] AND ISNULL(p.[decSubTotal], 0) >= 0 AND p.[dteJournalDate] >= @StartDate AND p.[dteJournalDate] < @e) AS [PurchaseInvoiceQty],
+        (SELECT CAST(ISNULL(SUM(p.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblInvoiceDocP] p WHERE p.[strUserName] = u.[strUserName] AND ISNULL(p.[decSubTotal], 0) >= 0 AND p.[dteJournalDate] >= @StartDate AND p.[dteJournalDate] < @e) AS [PurchaseInvoiceValue],
+        (SELECT COUNT(*) FROM [dbo].[tblInvoiceDocP] p WHERE p.[strUserName] = u.[strUserName] AND ISNULL(p.[decSubTotal], 0) < 0 AND p.[dteJournalDate] >= @StartDate AND p.[dteJournalDate] < @e) AS [DebitNoteQty],
+        (SELECT CAST(ISNULL(-SUM(p.[decSubTotal]), 0) AS decimal(19,4)) FROM [dbo].[tblInvoiceDocP] p WHERE p.[strUserName] = u.[strUserName] AND ISNULL(p.[decSubTotal], 0) < 0 AND p.[dteJournalDate] >= @StartDate AND p.[dteJournalDate] < @e) AS [DebitNoteValue]
+    FROM [dbo].[tblUsers] u
+    ORDER BY u.[strUserName];
+END
+GO
+
+-- ===================== Warehouse dashboard: pick tickets (010 DAL.27, 001 UCDash_Warehouse) =====================
+-- Pick tickets still open (not picked) dated in the period, per ticket: the order, customer,
+-- location, the order's department, lines and lines not fully picked.
+CREATE PROCEDURE [dbo].[prGetOpenPickTicketsData]
+    @WHJournalStartDate datetime,
+    @WHJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT p.[strPkTkDocID], p.[strOrdDocID], p.[strCustName], p.[dteJournalDate], p.[dteRequired], p.[strUserName],
+        (SELECT MIN(d.[strLocation]) FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID]) AS [Location],
+        o.[intDept] AS [Department],
+        (SELECT COUNT(*) FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID]) AS [TotalItems],
+        (SELECT COUNT(*) FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID] AND ISNULL(d.[decQtyPicked], 0) < ISNULL(d.[decQty], 0)) AS [ItemsRemain],
+        CASE WHEN ISNULL(p.[bitPicked], 0) = 1 THEN 'Picked'
+             WHEN EXISTS (SELECT 1 FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID] AND ISNULL(d.[decQtyPicked], 0) <> 0) THEN 'Partly picked'
+             ELSE 'Not picked' END AS [PickStatus]
+    FROM [dbo].[tblPickTickets] p
+    LEFT JOIN [dbo].[tblOrderDoc] o ON o.[strOrdDocID] = p.[strOrdDocID]
+    WHERE ISNULL(p.[bitCleared], 0) = 0 AND ISNULL(p.[bitPicked], 0) = 0
+      AND p.[dteJournalDate] >= @WHJournalStartDate AND p.[dteJournalDate] < DATEADD(day, 1, @WHJournalEndDate)
+    ORDER BY p.[dteRequired], p.[strPkTkDocID];
+END
+GO
+
+-- Pick tickets picked or closed, dated in the period.
+CREATE PROCEDURE [dbo].[prGetClosedPickTicketsData]
+    @WHCPTJournalStartDate datetime,
+    @WHCPTJournalEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT p.[strPkTkDocID], p.[strOrdDocID], p.[strCustName], p.[dteJournalDate], p.[dteRequired], p.[strUserName], p.[dtePicked],
+        (SELECT MIN(d.[strLocation]) FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID]) AS [Location],
+        o.[intDept] AS [Department],
+        (SELECT COUNT(*) FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID]) AS [TotalItems],
+        (SELECT COUNT(*) FROM [dbo].[tblPickTicketsDT] d WHERE d.[strPkTkDocId] = p.[strPkTkDocID] AND ISNULL(d.[decQtyPicked], 0) < ISNULL(d.[decQty], 0)) AS [ItemsRemain],
+        CASE WHEN ISNULL(p.[bitPicked], 0) = 1 THEN 'Picked' ELSE 'Closed' END AS [PickStatus]
+    FROM [dbo].[tblPickTickets] p
+    LEFT JOIN [dbo].[tblOrderDoc] o ON o.[strOrdDocID] = p.[strOrdDocID]
+    WHERE (ISNULL(p.[bitCleared], 0) = 1 OR ISNULL(p.[bitPicked], 0) = 1)
+      AND p.[dteJournalDate] >= @WHCPTJournalStartDate AND p.[dteJournalDate] < DATEADD(day, 1, @WHCPTJournalEndDate)
+    ORDER BY p.[dteJournalDate], p.[strPkTkDocID];
+END
+GO
+
+-- ===================== Bins (010 DAL.30/DAL.32, 001 winInvLocBinPicker, WinAssigntemsToBin) =====================
+-- The bins of a location for picking an item's bin: what the item has in each (available, max),
+-- and the bin's user restrictions (NoOfBinCode users listed; UserName is the given user when
+-- listed). @SQstrBinIds keeps to the listed bin ids; zero on hand bins only when asked.
+CREATE PROCEDURE [dbo].[prGetLocationBins]
+    @SQstrLocationName nvarchar(255),
+    @SQstrPartNumber nvarchar(100) = NULL,
+    @SQstrSearchText nvarchar(255) = NULL,
+    @SQstrBinIds nvarchar(max) = NULL,
+    @SQblnZeroOnHand bit = 0,
+    @SQstrUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.[lngId] AS [lngBinId], b.[strBinCode], b.[strDescription], CAST(0 AS decimal(19,4)) AS [decIssueQty],
+        CAST(ISNULL(e.[decAvail], 0) AS decimal(19,4)) AS [decAvail], CAST(ISNULL(e.[decMaximumQty], 0) AS decimal(19,4)) AS [decMaximumQty],
+        CAST(ISNULL(e.[decOnHand], 0) AS decimal(19,4)) AS [decOnHand], CAST(ISNULL(i.[bitInvSerialType], 0) AS bit) AS [bitInvSerialType],
+        CAST(0 AS decimal(19,4)) AS [decOldQty], CAST(ISNULL(b.[bitPickingBin], 0) AS bit) AS [bitPickingBin],
+        CAST((SELECT COUNT(*) FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode]) AS int) AS [NoOfBinCode],
+        ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblInvLocBinSec] s WHERE s.[strLocName] = b.[strLocName] AND s.[strBinCode] = b.[strBinCode] AND s.[strUserName] = @SQstrUserName), '') AS [UserName]
+    FROM [dbo].[tblInvLocBin] b
+    LEFT JOIN [dbo].[tblInvExtBin] e ON e.[lngBinId] = b.[lngId] AND e.[strLocName] = b.[strLocName] AND e.[strPartNumber] = @SQstrPartNumber
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = @SQstrPartNumber
+    WHERE b.[strLocName] = @SQstrLocationName AND ISNULL(b.[bitInactive], 0) = 0
+      AND (e.[lngBinId] IS NOT NULL OR @SQstrPartNumber IS NULL OR @SQstrPartNumber = '')
+      AND (ISNULL(@SQblnZeroOnHand, 0) = 1 OR ISNULL(e.[decOnHand], 0) <> 0)
+      AND (@SQstrSearchText IS NULL OR @SQstrSearchText = '' OR b.[strBinCode] LIKE '%' + @SQstrSearchText + '%' OR b.[strDescription] LIKE '%' + @SQstrSearchText + '%')
+      AND (@SQstrBinIds IS NULL OR @SQstrBinIds = '' OR CAST(b.[lngId] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQstrBinIds, ',')))
+    ORDER BY b.[strBinCode];
+END
+GO
+
+-- The location's items with their settings and quantities in the bin.
+CREATE PROCEDURE [dbo].[prGetItemsForInvLocationBin]
+    @SQstrLocationName nvarchar(255),
+    @SQstrBinCode nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT x.[strPartNumber], i.[strDesc], CAST(ISNULL(e.[decMaximumQty], 0) AS decimal(19,4)) AS [decMaximumQty],
+        CAST(ISNULL(e.[bitAllowed], 0) AS bit) AS [bitAllowed], CAST(ISNULL(e.[bitDefault], 0) AS bit) AS [bitDefault],
+        CAST(ISNULL(e.[decOnHand], 0) AS decimal(19,4)) AS [intOnHand], CAST(ISNULL(e.[decAlloc], 0) AS decimal(19,4)) AS [intAlloc], CAST(ISNULL(e.[decAvail], 0) AS decimal(19,4)) AS [intAvail],
+        b.[lngId] AS [lngBinId]
+    FROM [dbo].[tblInvExt] x
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = x.[strPartNumber]
+    INNER JOIN [dbo].[tblInvLocBin] b ON b.[strLocName] = x.[strLocName] AND b.[strBinCode] = @SQstrBinCode
+    LEFT JOIN [dbo].[tblInvExtBin] e ON e.[strPartNumber] = x.[strPartNumber] AND e.[strLocName] = x.[strLocName] AND e.[lngBinId] = b.[lngId]
+    WHERE x.[strLocName] = @SQstrLocationName AND ISNULL(i.[intType], 0) <> 4
+    ORDER BY x.[strPartNumber];
+END
+GO
+
+-- ===================== GL reports: chart of accounts, trial balance (010 DAL.2x, 001 ucRpt*) =====================
+-- The year a report reads: the current year's tables, last year's (LY) or a history year
+-- (Hist, by uidYearID).
+-- Every account with all its settings, in the table's column order (the report reads by position).
+CREATE PROCEDURE [dbo].[SPRptListAccountsLoadQuery_1]
+    @rbCurrentYear_IsChecked bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@rbCurrentYear_IsChecked, 1) = 1
+        SELECT ISNULL(a.[intGLNumber], '') AS [intGLNumber],
+        ISNULL(a.[strDesc], '') AS [strDesc],
+        CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass],
+        CAST(ISNULL(a.[bitInactive], 0) AS bit) AS [bitInactive],
+        CAST(ISNULL(a.[decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance],
+        CAST(ISNULL(a.[decBalance], 0) AS decimal(19,4)) AS [decBalance],
+        CAST(ISNULL(a.[decLYOpenBalance], 0) AS decimal(19,4)) AS [decLYOpenBalance],
+        CAST(ISNULL(a.[decLYEndBalance], 0) AS decimal(19,4)) AS [decLYEndBalance],
+        CAST(ISNULL(a.[bitBank], 0) AS bit) AS [bitBank],
+        CAST(ISNULL(a.[bitRecon], 0) AS bit) AS [bitRecon],
+        CAST(ISNULL(a.[bitInventory], 0) AS bit) AS [bitInventory],
+        CAST(ISNULL(a.[bitBudget], 0) AS bit) AS [bitBudget],
+        CAST(ISNULL(a.[bitUsed], 0) AS bit) AS [bitUsed],
+        CAST(ISNULL(a.[bitUsedLY], 0) AS bit) AS [bitUsedLY],
+        CAST(ISNULL(a.[bitLinkREarnings], 0) AS bit) AS [bitLinkREarnings],
+        CAST(ISNULL(a.[bitLinkCEarnings], 0) AS bit) AS [bitLinkCEarnings],
+        CAST(ISNULL(a.[bitLinkAP], 0) AS bit) AS [bitLinkAP],
+        CAST(ISNULL(a.[bitLinkPurDisc], 0) AS bit) AS [bitLinkPurDisc],
+        CAST(ISNULL(a.[bitLinkAR], 0) AS bit) AS [bitLinkAR],
+        CAST(ISNULL(a.[bitLinkSalesDisc], 0) AS bit) AS [bitLinkSalesDisc],
+        CAST(ISNULL(a.[bitLinkAssCosts], 0) AS bit) AS [bitLinkAssCosts],
+        CAST(ISNULL(a.[bitLinkAdjWriteOff], 0) AS bit) AS [bitLinkAdjWriteOff],
+        CAST(ISNULL(a.[bitIsLinkedAccount], 0) AS bit) AS [bitIsLinkedAccount],
+        CAST(ISNULL(a.[bitDefBank], 0) AS bit) AS [bitDefBank],
+        CAST(ISNULL(a.[bitLinkDeposit], 0) AS bit) AS [bitLinkDeposit],
+        CAST(ISNULL(a.[bitLinkPrePay], 0) AS bit) AS [bitLinkPrePay],
+        ISNULL(a.[strField1], '') AS [strField1],
+        ISNULL(a.[strField2], '') AS [strField2],
+        ISNULL(a.[strField3], '') AS [strField3],
+        ISNULL(a.[strField4], '') AS [strField4],
+        ISNULL(a.[strField5], '') AS [strField5],
+        ISNULL(a.[strField6], '') AS [strField6],
+        CAST(ISNULL(a.[bitLinkExc], 0) AS bit) AS [bitLinkExc],
+        CAST(ISNULL(a.[bitAllowCenters], 0) AS bit) AS [bitAllowCenters],
+        CAST(ISNULL(a.[intCheqNumber], 0) AS int) AS [intCheqNumber],
+        ISNULL(a.[strCurrency], '') AS [strCurrency],
+        CAST(ISNULL(a.[decOpenBalanceF], 0) AS decimal(19,4)) AS [decOpenBalanceF],
+        CAST(ISNULL(a.[decBalanceF], 0) AS decimal(19,4)) AS [decBalanceF],
+        CAST(ISNULL(a.[decLYOpenBalanceF], 0) AS decimal(19,4)) AS [decLYOpenBalanceF],
+        CAST(ISNULL(a.[decLYEndBalanceF], 0) AS decimal(19,4)) AS [decLYEndBalanceF],
+        CAST(ISNULL(a.[bitLinkGRV], 0) AS bit) AS [bitLinkGRV],
+        CAST(ISNULL(a.[bitLinkAddCost], 0) AS bit) AS [bitLinkAddCost],
+        CAST(ISNULL(a.[bitLinkDelAdvice], 0) AS bit) AS [bitLinkDelAdvice],
+        CAST(ISNULL(a.[bitLinkWIP], 0) AS bit) AS [bitLinkWIP],
+        CAST(ISNULL(a.[bitLinkManStandardCost], 0) AS bit) AS [bitLinkManStandardCost]
+        FROM [dbo].[tblAccounts] a ORDER BY a.[intGLNumber];
+    ELSE
+        SELECT ISNULL(a.[intGLNumber], '') AS [intGLNumber],
+        ISNULL(a.[strDesc], '') AS [strDesc],
+        CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass],
+        CAST(ISNULL(a.[bitInactive], 0) AS bit) AS [bitInactive],
+        CAST(ISNULL(a.[decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance],
+        CAST(ISNULL(a.[decBalance], 0) AS decimal(19,4)) AS [decBalance],
+        CAST(ISNULL(a.[decLYOpenBalance], 0) AS decimal(19,4)) AS [decLYOpenBalance],
+        CAST(ISNULL(a.[decLYEndBalance], 0) AS decimal(19,4)) AS [decLYEndBalance],
+        CAST(ISNULL(a.[bitBank], 0) AS bit) AS [bitBank],
+        CAST(ISNULL(a.[bitRecon], 0) AS bit) AS [bitRecon],
+        CAST(ISNULL(a.[bitInventory], 0) AS bit) AS [bitInventory],
+        CAST(ISNULL(a.[bitBudget], 0) AS bit) AS [bitBudget],
+        CAST(ISNULL(a.[bitUsed], 0) AS bit) AS [bitUsed],
+        CAST(ISNULL(a.[bitUsedLY], 0) AS bit) AS [bitUsedLY],
+        CAST(ISNULL(a.[bitLinkREarnings], 0) AS bit) AS [bitLinkREarnings],
+        CAST(ISNULL(a.[bitLinkCEarnings], 0) AS bit) AS [bitLinkCEarnings],
+        CAST(ISNULL(a.[bitLinkAP], 0) AS bit) AS [bitLinkAP],
+        CAST(ISNULL(a.[bitLinkPurDisc], 0) AS bit) AS [bitLinkPurDisc],
+        CAST(ISNULL(a.[bitLinkAR], 0) AS bit) AS [bitLinkAR],
+        CAST(ISNULL(a.[bitLinkSalesDisc], 0) AS bit) AS [bitLinkSalesDisc],
+        CAST(ISNULL(a.[bitLinkAssCosts], 0) AS bit) AS [bitLinkAssCosts],
+        CAST(ISNULL(a.[bitLinkAdjWriteOff], 0) AS bit) AS [bitLinkAdjWriteOff],
+        CAST(ISNULL(a.[bitIsLinkedAccount], 0) AS bit) AS [bitIsLinkedAccount],
+        CAST(ISNULL(a.[bitDefBank], 0) AS bit) AS [bitDefBank],
+        CAST(ISNULL(a.[bitLinkDeposit], 0) AS bit) AS [bitLinkDeposit],
+        CAST(ISNULL(a.[bitLinkPrePay], 0) AS bit) AS [bitLinkPrePay],
+        ISNULL(a.[strField1], '') AS [strField1],
+        ISNULL(a.[strField2], '') AS [strField2],
+        ISNULL(a.[strField3], '') AS [strField3],
+        ISNULL(a.[strField4], '') AS [strField4],
+        ISNULL(a.[strField5], '') AS [strField5],
+        ISNULL(a.[strField6], '') AS [strField6],
+        CAST(ISNULL(a.[bitLinkExc], 0) AS bit) AS [bitLinkExc],
+        CAST(ISNULL(a.[bitAllowCenters], 0) AS bit) AS [bitAllowCenters],
+        CAST(ISNULL(a.[intCheqNumber], 0) AS int) AS [intCheqNumber],
+        ISNULL(a.[strCurrency], '') AS [strCurrency],
+        CAST(ISNULL(a.[decOpenBalanceF], 0) AS decimal(19,4)) AS [decOpenBalanceF],
+        CAST(ISNULL(a.[decBalanceF], 0) AS decimal(19,4)) AS [decBalanceF],
+        CAST(ISNULL(a.[decLYOpenBalanceF], 0) AS decimal(19,4)) AS [decLYOpenBalanceF],
+        CAST(ISNULL(a.[decLYEndBalanceF], 0) AS decimal(19,4)) AS [decLYEndBalanceF],
+        CAST(ISNULL(a.[bitLinkGRV], 0) AS bit) AS [bitLinkGRV],
+        CAST(ISNULL(a.[bitLinkAddCost], 0) AS bit) AS [bitLinkAddCost],
+        CAST(ISNULL(a.[bitLinkDelAdvice], 0) AS bit) AS [bitLinkDelAdvice],
+        CAST(ISNULL(a.[bitLinkWIP], 0) AS bit) AS [bitLinkWIP],
+        CAST(ISNULL(a.[bitLinkManStandardCost], 0) AS bit) AS [bitLinkManStandardCost]
+        FROM [dbo].[tblAccountsLY] a ORDER BY a.[intGLNumber];
+END
+GO
+
+-- Trial balance: account, description, balance (in the account's normal sign) and type.
+CREATE PROCEDURE [dbo].[SPRptTrialBalLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
+        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
+        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
+        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+END
+GO
+
+-- As at a date: per account, what was posted after it, in the account's normal sign and turned
+-- round (the report adds it to the balance to take it back off). Credit-normal types are
+-- liabilities (2), equity (3) and income (4).
+CREATE PROCEDURE [dbo].[SPRptTrialBalLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQAsAtDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #m ([intGLNumber] nvarchar(50), [decAmount] decimal(19,4));
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        INSERT INTO #m SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[uidYearID] = @SQuidYearID AND j.[dteJournalDate] >= DATEADD(day, 1, @SQAsAtDate);
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        INSERT INTO #m SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= DATEADD(day, 1, @SQAsAtDate);
+    ELSE
+        INSERT INTO #m SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= DATEADD(day, 1, @SQAsAtDate);
+    SELECT m.[intGLNumber], CAST(CASE WHEN a.[intAccType] IN (2, 3, 4) THEN SUM(ISNULL(m.[decAmount], 0)) ELSE -SUM(ISNULL(m.[decAmount], 0)) END AS decimal(19,4)) AS [decAmount]
+    FROM #m m LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = m.[intGLNumber]
+    GROUP BY m.[intGLNumber], a.[intAccType]
+    HAVING SUM(ISNULL(m.[decAmount], 0)) <> 0
+    ORDER BY m.[intGLNumber];
+END
+GO
+
+-- Movement trial balance: the accounts (number, description, balance, type), every account listed.
+CREATE PROCEDURE [dbo].[SPRptTrialBalMovementLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
+        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID ORDER BY [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
+        FROM [dbo].[tblAccountsLY] ORDER BY [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
+        FROM [dbo].[tblAccounts] ORDER BY [intGLNumber];
+END
+GO
+
+-- What was posted to each account between the two dates, in the account's normal sign.
+CREATE PROCEDURE [dbo].[SPRptTrialBalMovementLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQFromDate datetime,
+    @SQToDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #m ([intGLNumber] nvarchar(50), [decAmount] decimal(19,4));
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        INSERT INTO #m SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[uidYearID] = @SQuidYearID AND j.[dteJournalDate] >= @SQFromDate AND j.[dteJournalDate] < DATEADD(day, 1, @SQToDate);
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        INSERT INTO #m SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQFromDate AND j.[dteJournalDate] < DATEADD(day, 1, @SQToDate);
+    ELSE
+        INSERT INTO #m SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQFromDate AND j.[dteJournalDate] < DATEADD(day, 1, @SQToDate);
+    SELECT m.[intGLNumber], CAST(CASE WHEN a.[intAccType] IN (2, 3, 4) THEN -SUM(ISNULL(m.[decAmount], 0)) ELSE SUM(ISNULL(m.[decAmount], 0)) END AS decimal(19,4)) AS [decAmount]
+    FROM #m m LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = m.[intGLNumber]
+    GROUP BY m.[intGLNumber], a.[intAccType]
+    ORDER BY m.[intGLNumber];
+END
+GO
+
+-- ===================== Tables the business services read and write (Palladium.BusinessService) =====================
+CREATE TABLE [dbo].[tblAbbreviations] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strAbbreviation] nvarchar(100) NOT NULL,
+    [strFullForm] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteDateAdded] datetime NULL,
+    CONSTRAINT [PK_tblAbbreviations] PRIMARY KEY ([lngID])
+)
+GO
+
+CREATE TABLE [dbo].[tblUsersAccessTree] (
+    [lngId] bigint NOT NULL,
+    [intLevel] int NULL,
+    [strTitle] nvarchar(255) NULL,
+    [strDisplayOrder] nvarchar(50) NULL,
+    [strTabName] nvarchar(100) NULL,
+    [bitCustomCube] bit NULL DEFAULT 0,
+    [intParentId] int NULL,
+    [strGroup] nvarchar(100) NULL,
+    CONSTRAINT [PK_tblUsersAccessTree] PRIMARY KEY ([lngId])
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDrTenderTypes] (
+    [strDrawerName] nvarchar(100) NOT NULL,
+    [strTenderTypeName] nvarchar(100) NOT NULL,
+    [bitUsed] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblPOSDrTenderTypes] PRIMARY KEY ([strDrawerName], [strTenderTypeName])
+)
+GO
+
+CREATE TABLE [dbo].[tblEFTDetails] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strInvoiceDocID] nvarchar(100) NULL,
+    [strEFTType] nvarchar(50) NULL,
+    [intModuleType] int NULL,
+    [strRequestData] nvarchar(max) NULL,
+    [strResponseData] nvarchar(max) NULL,
+    [dteCreated] datetime NULL,
+    CONSTRAINT [PK_tblEFTDetails] PRIMARY KEY ([lngID])
+)
+GO
+
+-- ===================== Tax reports (010 DAL.25, 001 ucRptTaxes) =====================
+-- Tax lines in the period (all codes, or the comma list in @SQCriteria): name, status,
+-- refundable, type, date, document (the payment for discount adjustments, the cash book line's
+-- account and comment for cash book entries, else the vendor/customer, by name when asked),
+-- amounts, tax id, module, document number, VAT number, payment id.
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_1]
+    @optAll_IsChecked bit = 1,
+    @SQCriteria nvarchar(max) = NULL,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQDisplayNames bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[strTaxName], CAST(ISNULL(d.[intStatus], 0) AS int) AS [intStatus], CAST(ISNULL(d.[bitRefundable], 0) AS bit) AS [bitRefundable], CAST(ISNULL(d.[intType], 0) AS int) AS [intType], t.[dteJournalDate],
+        ISNULL(CASE WHEN t.[strDocNumber] = 'Discount Adj'
+            THEN CASE WHEN t.[intModule] = 5 THEN ISNULL((SELECT TOP 1 p.[strSource] FROM [dbo].[tblCustPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate]), '')
+                      ELSE ISNULL((SELECT TOP 1 p.[strSource] FROM [dbo].[tblVendPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate]), '') END + ', ' + t.[strDocNumber]
+            ELSE t.[strDocNumber] + ', ' + CASE WHEN je1.[strJEDocID] IS NOT NULL THEN CAST(je1.[intGLNumber] AS nvarchar(50)) + ', ' + ISNULL(je1.[strLineComment], '')
+                                                WHEN je2.[strJEDocID] IS NOT NULL THEN CAST(je2.[intGLNumber] AS nvarchar(50)) + ', ' + ISNULL(je2.[strLineComment], '')
+                                                ELSE CASE WHEN ISNULL(@SQDisplayNames, 0) = 1 THEN ISNULL(CASE t.[intModule] WHEN 1 THEN (SELECT TOP 1 NULLIF(v.[strVendDesc], '') FROM [dbo].[tblVendors] v WHERE v.[strVendName] = t.[strVendCustName]) ELSE (SELECT TOP 1 NULLIF(c.[strCustDesc], '') FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = t.[strVendCustName]) END, t.[strVendCustName]) ELSE t.[strVendCustName] END END END, '') AS [Document],
+        CAST(ISNULL(d.[decAmtSubTax], 0) AS decimal(19,4)) AS [decAmtSubTax], CAST(ISNULL(d.[decTaxAmt], 0) AS decimal(19,4)) AS [decTaxAmt], CAST(ISNULL(d.[decTotOthTax], 0) AS decimal(19,4)) AS [decTotOthTax],
+        t.[lngTaxID], CAST(ISNULL(t.[intModule], 0) AS int) AS [intModule], t.[strDocNumber],
+        ISNULL(CASE t.[intModule] WHEN 1 THEN (SELECT TOP 1 v.[strVAT] FROM [dbo].[tblVendors] v WHERE v.[strVendName] = t.[strVendCustName]) ELSE (SELECT TOP 1 c.[strVAT] FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = t.[strVendCustName]) END, '') AS [strVendCustVatNo],
+        CAST(ISNULL(CASE WHEN t.[strDocNumber] = 'Discount Adj' THEN CASE WHEN t.[intModule] = 5 THEN (SELECT TOP 1 p.[lngCustPayID] FROM [dbo].[tblCustPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate])
+                                ELSE (SELECT TOP 1 p.[lngVendPayID] FROM [dbo].[tblVendPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate]) END END, 0) AS int) AS [lngPayID]
+    FROM [dbo].[tblTax] t
+    INNER JOIN [dbo].[tblTaxDT] d ON d.[lngTaxID] = t.[lngTaxID]
+    LEFT JOIN [dbo].[tblJournalEntryDocCBDT] je1 ON je1.[strJEDocID] = t.[strDocNumber] AND je1.[intLineNo] = d.[intLine] AND t.[intModule] = 5 AND t.[intType] = 1 AND je1.[intType] = 0 AND t.[strDocNumber] <> 'Discount Adj'
+    LEFT JOIN [dbo].[tblJournalEntryDocCBDT] je2 ON je2.[strJEDocID] = t.[strDocNumber] AND je2.[intLineNo] = d.[intLine] AND t.[intModule] = 3 AND t.[intType] = 2 AND je2.[intType] = 1 AND t.[strDocNumber] <> 'Discount Adj'
+    WHERE t.[dteJournalDate] BETWEEN @SQStart AND @SQFinish
+      AND (ISNULL(@optAll_IsChecked, 1) = 1 OR d.[strTaxCode] IN (SELECT DISTINCT [Value] FROM [dbo].[fnSplitStringAsTable](@SQCriteria, ',')))
+    ORDER BY d.[strTaxName], d.[intStatus], d.[bitRefundable], d.[intType], t.[dteJournalDate];
+END
+GO
+
+-- The same lines grouped by tax code: the code and its description follow.
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_7]
+    @optAll_IsChecked bit = 1,
+    @SQCriteria nvarchar(max) = NULL,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQDisplayNames bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[strTaxName], CAST(ISNULL(d.[intStatus], 0) AS int) AS [intStatus], CAST(ISNULL(d.[bitRefundable], 0) AS bit) AS [bitRefundable], CAST(ISNULL(d.[intType], 0) AS int) AS [intType], t.[dteJournalDate],
+        ISNULL(CASE WHEN t.[strDocNumber] = 'Discount Adj'
+            THEN CASE WHEN t.[intModule] = 5 THEN ISNULL((SELECT TOP 1 p.[strSource] FROM [dbo].[tblCustPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate]), '')
+                      ELSE ISNULL((SELECT TOP 1 p.[strSource] FROM [dbo].[tblVendPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate]), '') END + ', ' + t.[strDocNumber]
+            ELSE t.[strDocNumber] + ', ' + CASE WHEN je1.[strJEDocID] IS NOT NULL THEN CAST(je1.[intGLNumber] AS nvarchar(50)) + ', ' + ISNULL(je1.[strLineComment], '')
+                                                WHEN je2.[strJEDocID] IS NOT NULL THEN CAST(je2.[intGLNumber] AS nvarchar(50)) + ', ' + ISNULL(je2.[strLineComment], '')
+                                                ELSE CASE WHEN ISNULL(@SQDisplayNames, 0) = 1 THEN ISNULL(CASE t.[intModule] WHEN 1 THEN (SELECT TOP 1 NULLIF(v.[strVendDesc], '') FROM [dbo].[tblVendors] v WHERE v.[strVendName] = t.[strVendCustName]) ELSE (SELECT TOP 1 NULLIF(c.[strCustDesc], '') FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = t.[strVendCustName]) END, t.[strVendCustName]) ELSE t.[strVendCustName] END END END, '') AS [Document],
+        CAST(ISNULL(d.[decAmtSubTax], 0) AS decimal(19,4)) AS [decAmtSubTax], CAST(ISNULL(d.[decTaxAmt], 0) AS decimal(19,4)) AS [decTaxAmt], CAST(ISNULL(d.[decTotOthTax], 0) AS decimal(19,4)) AS [decTotOthTax],
+        t.[lngTaxID], CAST(ISNULL(t.[intModule], 0) AS int) AS [intModule], t.[strDocNumber],
+        ISNULL(CASE t.[intModule] WHEN 1 THEN (SELECT TOP 1 v.[strVAT] FROM [dbo].[tblVendors] v WHERE v.[strVendName] = t.[strVendCustName]) ELSE (SELECT TOP 1 c.[strVAT] FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = t.[strVendCustName]) END, '') AS [strVendCustVatNo],
+        CAST(ISNULL(CASE WHEN t.[strDocNumber] = 'Discount Adj' THEN CASE WHEN t.[intModule] = 5 THEN (SELECT TOP 1 p.[lngCustPayID] FROM [dbo].[tblCustPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate])
+                                ELSE (SELECT TOP 1 p.[lngVendPayID] FROM [dbo].[tblVendPay] p WHERE p.[lngJourID] = t.[lngJournalID] AND p.[dteJournalDate] = t.[dteJournalDate]) END END, 0) AS int) AS [lngPayID],
+        ISNULL(d.[strTaxCode], '') AS [strTaxCode], ISNULL((SELECT TOP 1 c.[strDescription] FROM [dbo].[tblTaxCodes] c WHERE c.[strTaxCode] = d.[strTaxCode]), '') AS [strTaxCodeDesc]
+    FROM [dbo].[tblTax] t
+    INNER JOIN [dbo].[tblTaxDT] d ON d.[lngTaxID] = t.[lngTaxID]
+    LEFT JOIN [dbo].[tblJournalEntryDocCBDT] je1 ON je1.[strJEDocID] = t.[strDocNumber] AND je1.[intLineNo] = d.[intLine] AND t.[intModule] = 5 AND t.[intType] = 1 AND je1.[intType] = 0 AND t.[strDocNumber] <> 'Discount Adj'
+    LEFT JOIN [dbo].[tblJournalEntryDocCBDT] je2 ON je2.[strJEDocID] = t.[strDocNumber] AND je2.[intLineNo] = d.[intLine] AND t.[intModule] = 3 AND t.[intType] = 2 AND je2.[intType] = 1 AND t.[strDocNumber] <> 'Discount Adj'
+    WHERE t.[dteJournalDate] BETWEEN @SQStart AND @SQFinish
+      AND (ISNULL(@optAll_IsChecked, 1) = 1 OR d.[strTaxCode] IN (SELECT DISTINCT [Value] FROM [dbo].[fnSplitStringAsTable](@SQCriteria, ',')))
+    ORDER BY d.[strTaxCode], d.[strTaxName], d.[intStatus], d.[bitRefundable], d.[intType], t.[dteJournalDate];
+END
+GO
+
+-- Tax documents in the period with their totals (one row per allocation); only those with VAT
+-- still unallocated when asked.
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_3]
+    @chkShowUnallocOnly_IsChecked bit = 0,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQDisplayNames bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(ISNULL(t.[intType], 0) AS int) AS [intType], t.[dteJournalDate], t.[strDocNumber], CASE WHEN ISNULL(@SQDisplayNames, 0) = 1 THEN ISNULL(CASE t.[intModule] WHEN 1 THEN (SELECT TOP 1 NULLIF(v.[strVendDesc], '') FROM [dbo].[tblVendors] v WHERE v.[strVendName] = t.[strVendCustName]) ELSE (SELECT TOP 1 NULLIF(c.[strCustDesc], '') FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = t.[strVendCustName]) END, t.[strVendCustName]) ELSE t.[strVendCustName] END AS [strVendCustName],
+        CAST(ISNULL(t.[decAmount], 0) AS decimal(19,4)) AS [decAmount], CAST(ISNULL(t.[decVAT], 0) AS decimal(19,4)) AS [decVAT], CAST(ISNULL(t.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
+        CAST(ISNULL(t.[intModule], 0) AS int) AS [intModule],
+        ISNULL(CASE t.[intModule] WHEN 1 THEN (SELECT TOP 1 v.[strVAT] FROM [dbo].[tblVendors] v WHERE v.[strVendName] = t.[strVendCustName]) ELSE (SELECT TOP 1 c.[strVAT] FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = t.[strVendCustName]) END, '') AS [strVendCustVatNo]
+    FROM [dbo].[tblTax] t
+    LEFT JOIN [dbo].[tblTaxAllocations] a ON a.[lngTaxID] = t.[lngTaxID]
+    WHERE t.[dteJournalDate] >= @SQStart AND t.[dteJournalDate] <= @SQFinish
+      AND (ISNULL(t.[decAmount], 0) <> 0 OR ISNULL(t.[decTotal], 0) <> 0)
+      AND (ISNULL(@chkShowUnallocOnly_IsChecked, 0) = 0 OR (ISNULL(t.[decVAT], 0) <> 0 AND ISNULL(a.[decUnAllocatedAmt], -1) <> 0))
+    ORDER BY t.[intType], t.[dteJournalDate];
+END
+GO
+
+-- Totals per tax name, status, refundable and type.
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_4]
+    @optAll_IsChecked bit = 1,
+    @SQCriteria nvarchar(max) = NULL,
+    @SQStart datetime,
+    @SQFinish datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[strTaxName], CAST(ISNULL(d.[intStatus], 0) AS int) AS [intStatus], CAST(ISNULL(d.[bitRefundable], 0) AS bit) AS [bitRefundable], CAST(ISNULL(d.[intType], 0) AS int) AS [intType],
+        CAST(SUM(ISNULL(d.[decAmtSubTax], 0)) AS decimal(19,4)) AS [decAmtSubTax], CAST(SUM(ISNULL(d.[decTaxAmt], 0)) AS decimal(19,4)) AS [decTaxAmt], CAST(SUM(ISNULL(d.[decTotOthTax], 0)) AS decimal(19,4)) AS [decTotOthTax]
+    FROM [dbo].[tblTax] t
+    INNER JOIN [dbo].[tblTaxDT] d ON d.[lngTaxID] = t.[lngTaxID]
+    WHERE t.[dteJournalDate] BETWEEN @SQStart AND @SQFinish
+      AND (ISNULL(@optAll_IsChecked, 1) = 1 OR d.[strTaxCode] IN (SELECT DISTINCT [Value] FROM [dbo].[fnSplitStringAsTable](@SQCriteria, ',')))
+    GROUP BY d.[strTaxName], d.[intStatus], d.[bitRefundable], d.[intType]
+    ORDER BY d.[strTaxName], d.[intStatus], d.[bitRefundable], d.[intType];
+END
+GO
+
+-- Totals per tax name and code (with the code's description).
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_5]
+    @optAll_IsChecked bit = 1,
+    @SQCriteria nvarchar(max) = NULL,
+    @SQStart datetime,
+    @SQFinish datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[strTaxName], ISNULL(d.[strTaxCode], '') AS [strTaxCode], CAST(ISNULL(d.[intStatus], 0) AS int) AS [intStatus], CAST(ISNULL(d.[bitRefundable], 0) AS bit) AS [bitRefundable], CAST(ISNULL(d.[intType], 0) AS int) AS [intType],
+        CAST(SUM(ISNULL(d.[decAmtSubTax], 0)) AS decimal(19,4)) AS [decAmtSubTax], CAST(SUM(ISNULL(d.[decTaxAmt], 0)) AS decimal(19,4)) AS [decTaxAmt], CAST(SUM(ISNULL(d.[decTotOthTax], 0)) AS decimal(19,4)) AS [decTotOthTax],
+        ISNULL((SELECT TOP 1 c.[strDescription] FROM [dbo].[tblTaxCodes] c WHERE c.[strTaxCode] = d.[strTaxCode]), '') AS [strTaxCodeDesc]
+    FROM [dbo].[tblTax] t
+    INNER JOIN [dbo].[tblTaxDT] d ON d.[lngTaxID] = t.[lngTaxID]
+    WHERE t.[dteJournalDate] >= @SQStart AND t.[dteJournalDate] <= @SQFinish
+      AND (ISNULL(@optAll_IsChecked, 1) = 1 OR d.[strTaxCode] IN (SELECT DISTINCT [Value] FROM [dbo].[fnSplitStringAsTable](@SQCriteria, ',')))
+    GROUP BY d.[strTaxName], d.[strTaxCode], d.[intStatus], d.[bitRefundable], d.[intType]
+    ORDER BY d.[strTaxName], d.[strTaxCode], d.[intStatus], d.[bitRefundable], d.[intType];
+END
+GO
+
+-- Tax codes for the report's pick list, searched on code or description when asked.
+CREATE PROCEDURE [dbo].[SPRptTaxesRefreshForm_1]
+    @SQSearch nvarchar(255) = NULL,
+    @optSearch_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strTaxCode], ISNULL([strDescription], '') AS [strDescription] FROM [dbo].[tblTaxCodes]
+    WHERE ISNULL(@optSearch_IsChecked, 0) = 0 OR [strTaxCode] LIKE @SQSearch OR [strDescription] LIKE @SQSearch
+    ORDER BY [strTaxCode];
+END
+GO
+
+-- First and last date with tax.
+CREATE PROCEDURE [dbo].[SPRptTaxes_Loaded]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT MIN([dteJournalDate]) AS [dteMin], MAX([dteJournalDate]) AS [dteMax] FROM [dbo].[tblTax];
+END
+GO
+
+-- ===================== Income statement (010 DAL.23, 001 ucRptIncome / clFinancialReportPreview) =====================
+-- The income statement accounts (types from @Revenue on) with their opening balance, class and
+-- the group they print in: operating revenue 0, other income @intOINum (0 within gross
+-- profit, else 2), cost of sales 1, expenses 3, interest 4, tax 5.
+CREATE PROCEDURE [dbo].[SPRptIncomeLoadQuery_1_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @CostOfGoodsSold int,
+    @InterestExpense int,
+    @IncomeTaxExpense int,
+    @Revenue int,
+    @OperatingRevenue int,
+    @intOINum int,
+    @Expense int,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass],
+            CASE WHEN [intAccClass] = @CostOfGoodsSold THEN 1 WHEN [intAccClass] = @InterestExpense THEN 4 WHEN [intAccClass] = @IncomeTaxExpense THEN 5
+                 WHEN [intAccType] = @Revenue AND [intAccClass] = @OperatingRevenue THEN 0 WHEN [intAccType] = @Revenue THEN @intOINum
+                 WHEN [intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+        FROM [dbo].[tblAccountsHist] WHERE [intAccType] >= @Revenue AND [uidYearID] = @SQuidYearID
+        ORDER BY [GroupSeq], [intAccType], [intAccClass], [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass],
+            CASE WHEN [intAccClass] = @CostOfGoodsSold THEN 1 WHEN [intAccClass] = @InterestExpense THEN 4 WHEN [intAccClass] = @IncomeTaxExpense THEN 5
+                 WHEN [intAccType] = @Revenue AND [intAccClass] = @OperatingRevenue THEN 0 WHEN [intAccType] = @Revenue THEN @intOINum
+                 WHEN [intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+        FROM [dbo].[tblAccountsLY] WHERE [intAccType] >= @Revenue
+        ORDER BY [GroupSeq], [intAccType], [intAccClass], [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass],
+            CASE WHEN [intAccClass] = @CostOfGoodsSold THEN 1 WHEN [intAccClass] = @InterestExpense THEN 4 WHEN [intAccClass] = @IncomeTaxExpense THEN 5
+                 WHEN [intAccType] = @Revenue AND [intAccClass] = @OperatingRevenue THEN 0 WHEN [intAccType] = @Revenue THEN @intOINum
+                 WHEN [intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+        FROM [dbo].[tblAccounts] WHERE [intAccType] >= @Revenue
+        ORDER BY [GroupSeq], [intAccType], [intAccClass], [intGLNumber];
+END
+GO
+
+-- What was posted to each account between the two dates.
+CREATE PROCEDURE [dbo].[SPRptIncomeLoadQuery_1_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+        FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID] AND j.[uidYearID] = e.[uidYearID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish AND e.[uidYearID] = @SQuidYearID
+        GROUP BY e.[intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+        FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish
+        GROUP BY e.[intGLNumber];
+    ELSE
+        SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+        FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish
+        GROUP BY e.[intGLNumber];
+END
+GO
+
+-- ===================== Balance sheet (010 DAL.2x, 001 ucRptBalSheet) =====================
+-- The balance sheet accounts (types below 4) with their opening balance and class.
+CREATE PROCEDURE [dbo].[SPRptBalSheetLoadQuery_1_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccountsHist] WHERE [intAccType] < 4 AND [uidYearID] = @SQuidYearID ORDER BY [intAccType], [intAccClass], [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccountsLY] WHERE [intAccType] < 4 ORDER BY [intAccType], [intAccClass], [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccounts] WHERE [intAccType] < 4 ORDER BY [intAccType], [intAccClass], [intGLNumber];
+END
+GO
+
+-- The current earnings account and what goes into it as at the date: postings to the revenue
+-- and expense ranges of the account legend (ProfitPlus / ProfitMinus) and their opening
+-- balances (AccumPlus / AccumMinus). Ranges compare the first segment of the account number.
+CREATE PROCEDURE [dbo].[SPRptBalSheetLoadQuery_1_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @len int = ISNULL((SELECT TOP 1 [intSeg1Length] FROM [dbo].[tblGLSegmentFormatSetup]), 0);
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [decOpenBalance] decimal(19,4), [bitLinkCEarnings] bit);
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decAmount] decimal(19,4));
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [decOpenBalance], [bitLinkCEarnings] FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID;
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate AND j.[uidYearID] = @SQuidYearID AND e.[uidYearID] = @SQuidYearID;
+    END
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [decOpenBalance], [bitLinkCEarnings] FROM [dbo].[tblAccountsLY];
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [decOpenBalance], [bitLinkCEarnings] FROM [dbo].[tblAccounts];
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate;
+    END
+    SELECT (SELECT TOP 1 [intGLNumber] FROM #a WHERE ISNULL([bitLinkCEarnings], 0) = 1) AS [intGLNumber],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #p WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendRev_GLNumberFrom AND @SQintoAccountLegendRev_GLNumberTo), 0) AS decimal(19,4)) AS [ProfitPlus],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #p WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendExp_GLNumberFrom AND @SQintoAccountLegendExp_GLNumberTo), 0) AS decimal(19,4)) AS [ProfitMinus],
+        CAST(ISNULL((SELECT SUM([decOpenBalance]) FROM #a WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendRev_GLNumberFrom AND @SQintoAccountLegendRev_GLNumberTo), 0) AS decimal(19,4)) AS [AccumPlus],
+        CAST(ISNULL((SELECT SUM([decOpenBalance]) FROM #a WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendExp_GLNumberFrom AND @SQintoAccountLegendExp_GLNumberTo), 0) AS decimal(19,4)) AS [AccumMinus];
+END
+GO
+
+-- What was posted to each account up to the as-at date.
+CREATE PROCEDURE [dbo].[SPRptBalSheetLoadQuery_1_3]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQAsAtDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decAmount] decimal(19,4));
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate AND j.[uidYearID] = @SQuidYearID AND e.[uidYearID] = @SQuidYearID;
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate;
+    ELSE
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate;
+    SELECT [intGLNumber], CAST(SUM(ISNULL([decAmount], 0)) AS decimal(19,4)) AS [decAmount] FROM #p GROUP BY [intGLNumber] ORDER BY [intGLNumber];
+END
+GO
+
+-- ===================== Original documents (revisions kept in tblInvoiceDocREV/REVDT; 010 DAL.29, 001 frmRptOrigInv) =====================
+-- @SQModules is the comma list of modules; revisions are matched to their lines by document and entry id.
+-- Sales document revisions in the period (by document date or revision date).
+CREATE PROCEDURE [dbo].[SP_RptOrigInv]
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQModules nvarchar(max),
+    @blnoptDocDate bit = 0,
+    @blnBPToolsMode bit = 0,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT r.[lngEntID], r.[strInvDocID], r.[lngJourID], r.[dteSystemDate], r.[dteJournalDate], r.[strUserName], r.[strCustName], (SELECT TOP 1 c.[strCustDesc] FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = r.[strCustName]) AS [strCustDesc],
+        CAST(ISNULL(r.[decTotal], 0) AS decimal(19,4)) AS [decTotal], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber], CAST(ISNULL(r.[intModule], 0) AS int) AS [intModule], r.[dteRevisionDate]
+    FROM [dbo].[tblInvoiceDocREV] r
+    WHERE r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ',')) AND (CASE WHEN ISNULL(@blnoptDocDate, 0) = 1 THEN r.[dteJournalDate] ELSE r.[dteRevisionDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY r.[strInvDocID], r.[intRevisionNumber];
+END
+GO
+
+-- Their lines.
+CREATE PROCEDURE [dbo].[SP_RptOrigInvDT]
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQModules nvarchar(max),
+    @blnoptDocDate bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngEntID], d.[strInvDocID], CAST(ISNULL(d.[intLineNo], 0) AS int) AS [intLineNo], d.[strPartNumber], d.[strPartDesc], d.[strLocation], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty],
+        d.[strUnit] AS [Unit], CAST(ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [Price], CAST(ISNULL(d.[decLineDiscAmt], 0) AS decimal(19,4)) AS [Discount], d.[strTaxCode] AS [TaxCode],
+        CAST(ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)) AS [TaxAmount], CAST(ISNULL(d.[decLineTotInc], 0) AS decimal(19,4)) AS [decLineTotInc], d.[uidTransactionFieldID] AS [uidTransactionID],
+        r.[dteRevisionDate], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber]
+    FROM [dbo].[tblInvoiceDocREVDT] d
+    INNER JOIN [dbo].[tblInvoiceDocREV] r ON r.[strInvDocID] = d.[strInvDocID] AND r.[lngEntID] = d.[lngEntID]
+    WHERE r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ',')) AND (CASE WHEN ISNULL(@blnoptDocDate, 0) = 1 THEN r.[dteJournalDate] ELSE r.[dteRevisionDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY d.[strInvDocID], r.[intRevisionNumber], d.[intLineNo];
+END
+GO
+
+-- Purchase document revisions in the period (the name is the vendor).
+CREATE PROCEDURE [dbo].[SP_RptOrigInvSetP]
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQModules nvarchar(max),
+    @blnoptDocDate bit = 0,
+    @blnBPToolsMode bit = 0,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT r.[lngEntID], r.[strInvDocID], r.[lngJourID], r.[dteSystemDate], r.[dteJournalDate], r.[strUserName], r.[strCustName], (SELECT TOP 1 v.[strVendDesc] FROM [dbo].[tblVendors] v WHERE v.[strVendName] = r.[strCustName]) AS [strCustDesc],
+        CAST(ISNULL(r.[decTotal], 0) AS decimal(19,4)) AS [decTotal], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber], CAST(ISNULL(r.[intModule], 0) AS int) AS [intModule], r.[dteRevisionDate]
+    FROM [dbo].[tblInvoiceDocREV] r
+    WHERE r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ',')) AND (CASE WHEN ISNULL(@blnoptDocDate, 0) = 1 THEN r.[dteJournalDate] ELSE r.[dteRevisionDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY r.[strInvDocID], r.[intRevisionNumber];
+END
+GO
+
+-- Their lines.
+CREATE PROCEDURE [dbo].[SP_RptOrigInvSetPDT]
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQModules nvarchar(max),
+    @blnoptDocDate bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngEntID], d.[strInvDocID], CAST(ISNULL(d.[intLineNo], 0) AS int) AS [intLineNo], d.[strPartNumber], d.[strPartDesc], d.[strLocation], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty],
+        d.[strUnit] AS [Unit], CAST(ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [Price], CAST(ISNULL(d.[decLineDiscAmt], 0) AS decimal(19,4)) AS [Discount], d.[strTaxCode] AS [TaxCode],
+        CAST(ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)) AS [TaxAmount], CAST(ISNULL(d.[decLineTotInc], 0) AS decimal(19,4)) AS [decLineTotInc], d.[uidTransactionFieldID] AS [uidTransactionID],
+        r.[dteRevisionDate], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber]
+    FROM [dbo].[tblInvoiceDocREVDT] d
+    INNER JOIN [dbo].[tblInvoiceDocREV] r ON r.[strInvDocID] = d.[strInvDocID] AND r.[lngEntID] = d.[lngEntID]
+    WHERE r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ',')) AND (CASE WHEN ISNULL(@blnoptDocDate, 0) = 1 THEN r.[dteJournalDate] ELSE r.[dteRevisionDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY d.[strInvDocID], r.[intRevisionNumber], d.[intLineNo];
+END
+GO
+
+-- One sales document's revisions.
+CREATE PROCEDURE [dbo].[SP_RptOrigInvNew]
+    @SQstrInvDocID nvarchar(100),
+    @SQModules nvarchar(max),
+    @blnBPToolsMode bit = 0,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT r.[lngEntID], r.[strInvDocID], r.[lngJourID], r.[dteSystemDate], r.[dteJournalDate], r.[strUserName], r.[strCustName], (SELECT TOP 1 c.[strCustDesc] FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = r.[strCustName]) AS [strCustDesc],
+        CAST(ISNULL(r.[decTotal], 0) AS decimal(19,4)) AS [decTotal], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber], CAST(ISNULL(r.[intModule], 0) AS int) AS [intModule], r.[dteRevisionDate]
+    FROM [dbo].[tblInvoiceDocREV] r
+    WHERE r.[strInvDocID] = @SQstrInvDocID AND r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ','))
+    ORDER BY r.[intRevisionNumber];
+END
+GO
+
+-- Their lines.
+CREATE PROCEDURE [dbo].[SP_RptOrigInvNewDT]
+    @SQModules nvarchar(max),
+    @SQstrInvDocID nvarchar(100),
+    @SQdocSubType nvarchar(50) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngEntID], d.[strInvDocID], CAST(ISNULL(d.[intLineNo], 0) AS int) AS [intLineNo], d.[strPartNumber], d.[strPartDesc], d.[strLocation], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty],
+        d.[strUnit] AS [Unit], CAST(ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [Price], CAST(ISNULL(d.[decLineDiscAmt], 0) AS decimal(19,4)) AS [Discount], d.[strTaxCode] AS [TaxCode],
+        CAST(ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)) AS [TaxAmount], CAST(ISNULL(d.[decLineTotInc], 0) AS decimal(19,4)) AS [decLineTotInc], d.[uidTransactionFieldID] AS [uidTransactionID],
+        r.[dteRevisionDate], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber]
+    FROM [dbo].[tblInvoiceDocREVDT] d
+    INNER JOIN [dbo].[tblInvoiceDocREV] r ON r.[strInvDocID] = d.[strInvDocID] AND r.[lngEntID] = d.[lngEntID]
+    WHERE d.[strInvDocID] = @SQstrInvDocID AND r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ','))
+    ORDER BY r.[intRevisionNumber], d.[intLineNo];
+END
+GO
+
+-- One purchase document's revisions.
+CREATE PROCEDURE [dbo].[SP_RptOrigInvNewP]
+    @SQstrInvDocID nvarchar(100),
+    @SQModules nvarchar(max),
+    @blnBPToolsMode bit = 0,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT r.[lngEntID], r.[strInvDocID], r.[lngJourID], r.[dteSystemDate], r.[dteJournalDate], r.[strUserName], r.[strCustName], (SELECT TOP 1 v.[strVendDesc] FROM [dbo].[tblVendors] v WHERE v.[strVendName] = r.[strCustName]) AS [strCustDesc],
+        CAST(ISNULL(r.[decTotal], 0) AS decimal(19,4)) AS [decTotal], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber], CAST(ISNULL(r.[intModule], 0) AS int) AS [intModule], r.[dteRevisionDate]
+    FROM [dbo].[tblInvoiceDocREV] r
+    WHERE r.[strInvDocID] = @SQstrInvDocID AND r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ','))
+    ORDER BY r.[intRevisionNumber];
+END
+GO
+
+-- Their lines.
+CREATE PROCEDURE [dbo].[SP_RptOrigInvNewPDT]
+    @SQModules nvarchar(max),
+    @SQstrInvDocID nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[lngEntID], d.[strInvDocID], CAST(ISNULL(d.[intLineNo], 0) AS int) AS [intLineNo], d.[strPartNumber], d.[strPartDesc], d.[strLocation], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty],
+        d.[strUnit] AS [Unit], CAST(ISNULL(d.[decPriceEaExc], 0) AS decimal(19,4)) AS [Price], CAST(ISNULL(d.[decLineDiscAmt], 0) AS decimal(19,4)) AS [Discount], d.[strTaxCode] AS [TaxCode],
+        CAST(ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)) AS [TaxAmount], CAST(ISNULL(d.[decLineTotInc], 0) AS decimal(19,4)) AS [decLineTotInc], d.[uidTransactionFieldID] AS [uidTransactionID],
+        r.[dteRevisionDate], CAST(ISNULL(r.[intRevisionNumber], 0) AS int) AS [intRevisionNumber]
+    FROM [dbo].[tblInvoiceDocREVDT] d
+    INNER JOIN [dbo].[tblInvoiceDocREV] r ON r.[strInvDocID] = d.[strInvDocID] AND r.[lngEntID] = d.[lngEntID]
+    WHERE d.[strInvDocID] = @SQstrInvDocID AND r.[intModule] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQModules, ','))
+    ORDER BY r.[intRevisionNumber], d.[intLineNo];
+END
+GO
+
+-- ===================== Vendor reconciliation worksheet, item budgets, journals to reverse =====================
+-- Per vendor: what is owed as at the reconciliation date, the statement balance and ledger
+-- balance recorded for that date, and the difference between what is owed and the statement.
+CREATE PROCEDURE [dbo].[prVendorReconWorksheet_SelectAll]
+    @dteReconDate datetime,
+    @bitIsActive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT v.[strVendName], ISNULL(v.[strVendDesc], '') AS [strVendDesc], ISNULL(v.[strCurrency], '') AS [strCurrency],
+        CAST(ISNULL(b.[decBalDue], 0) AS decimal(19,4)) AS [decBalDue], CAST(ISNULL(r.[decStatementBalance], 0) AS decimal(19,4)) AS [decStatementBal],
+        CAST(ISNULL(r.[decLedgerBalance], 0) AS decimal(19,4)) AS [decReconcilied],
+        CAST(ISNULL(b.[decBalDue], 0) - ISNULL(r.[decStatementBalance], 0) AS decimal(19,4)) AS [decVariance]
+    FROM [dbo].[tblVendors] v
+    LEFT JOIN (SELECT t.[strVendName], SUM(d.[decAmount]) AS [decBalDue]
+               FROM [dbo].[tblVendTrans] t INNER JOIN [dbo].[tblVendTransDT] d ON d.[lngVendTrID] = t.[lngVendTrID] AND ISNULL(d.[bitReversed], 0) = 0
+               WHERE d.[dteJournalDate] < DATEADD(day, 1, @dteReconDate)
+               GROUP BY t.[strVendName]) b ON b.[strVendName] = v.[strVendName]
+    LEFT JOIN [dbo].[tblVendorRecon] r ON r.[strVendorNo] = v.[strVendName] AND CAST(r.[dteReconDate] AS date) = CAST(@dteReconDate AS date)
+    WHERE ISNULL(@bitIsActive, 0) = 0 OR ISNULL(v.[bitInactive], 0) = 0
+    ORDER BY v.[strVendName];
+END
+GO
+
+-- Items with budget quantities: a material issue profile's lines (@SQlngId), else the
+-- employee's own budgets (@SQstrEmpNumber), else every active item with none.
+CREATE PROCEDURE [dbo].[prGetInventoryItemsBudget]
+    @SQIsEditMode bit = 0,
+    @SQlngId bigint = 0,
+    @SQstrEmpNumber nvarchar(50) = NULL,
+    @SQbitManual bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@SQlngId, 0) <> 0
+        SELECT d.[lngId], i.[strPartNumber], i.[strDesc], ISNULL(i.[strCategory], '') AS [strCategory], ISNULL(i.[strStockUnit], '') AS [strUnit],
+            CAST(ISNULL(d.[intBudgetFrequency], 0) AS int) AS [intBudgetFrequency], CAST(ISNULL(d.[intBudgetFrequency], 0) AS nvarchar(10)) AS [strBudgetFrequency],
+            CAST(ISNULL(d.[decBudgetQty], 0) AS decimal(19,4)) AS [decBudgetQty], CAST(1 AS bit) AS [bitSelected]
+        FROM [dbo].[tblEmpMaterialIssueProfileDT] d INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+        WHERE d.[lngProfileId] = @SQlngId ORDER BY i.[strPartNumber];
+    ELSE IF ISNULL(@SQstrEmpNumber, '') <> ''
+        SELECT CAST(0 AS bigint) AS [lngId], i.[strPartNumber], i.[strDesc], ISNULL(i.[strCategory], '') AS [strCategory], ISNULL(i.[strStockUnit], '') AS [strUnit],
+            CAST(ISNULL(b.[intBudgetFrequency], 0) AS int) AS [intBudgetFrequency], CAST(ISNULL(b.[intBudgetFrequency], 0) AS nvarchar(10)) AS [strBudgetFrequency],
+            CAST(ISNULL(b.[decBudgetQty], 0) AS decimal(19,4)) AS [decBudgetQty], CAST(CASE WHEN b.[strPartNumber] IS NULL THEN 0 ELSE 1 END AS bit) AS [bitSelected]
+        FROM [dbo].[tblInv] i LEFT JOIN [dbo].[tblEmpItemBudgetDT] b ON b.[strPartNumber] = i.[strPartNumber] AND b.[strEmpNumber] = @SQstrEmpNumber
+        WHERE ISNULL(i.[bitInactive], 0) = 0 AND (ISNULL(@SQIsEditMode, 0) = 1 OR b.[strPartNumber] IS NOT NULL)
+        ORDER BY i.[strPartNumber];
+    ELSE
+        SELECT CAST(0 AS bigint) AS [lngId], i.[strPartNumber], i.[strDesc], ISNULL(i.[strCategory], '') AS [strCategory], ISNULL(i.[strStockUnit], '') AS [strUnit],
+            CAST(0 AS int) AS [intBudgetFrequency], '0' AS [strBudgetFrequency], CAST(0 AS decimal(19,4)) AS [decBudgetQty], CAST(0 AS bit) AS [bitSelected]
+        FROM [dbo].[tblInv] i WHERE ISNULL(i.[bitInactive], 0) = 0 ORDER BY i.[strPartNumber];
+END
+GO
+
+-- Journal entries in the period that can be reversed (not yet reversed first), searched on
+-- document number, source or comment, in the order of the column OrderByField names.
+CREATE PROCEDURE [dbo].[prGetGridJournals]
+    @SearchText nvarchar(255) = NULL,
+    @StartDate datetime,
+    @EndDate datetime,
+    @OrderByField nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT j.[lngJourID] AS [lngJourId], d.[strJEDocID], j.[dteJournalDate], j.[strSource], ISNULL(d.[strComment], j.[strComment]) AS [strJournal],
+        j.[strComment] AS [strCommentEnt], j.[dteReverseDate], d.[strCurrency], CAST(ISNULL(d.[decExchange], 1) AS decimal(19,4)) AS [decExchangeRate],
+        CAST(CASE WHEN ISNULL(j.[bitIstobeReversed], 0) = 1 THEN 0 ELSE 1 END AS bit) AS [blnIsReversed]
+    INTO #j
+    FROM [dbo].[tblJournal] j
+    INNER JOIN [dbo].[tblJournalEntryDoc] d ON d.[lngJourID] = j.[lngJourID]
+    WHERE j.[dteJournalDate] >= @StartDate AND j.[dteJournalDate] <= @EndDate
+      AND (@SearchText IS NULL OR @SearchText = '' OR d.[strJEDocID] LIKE '%' + @SearchText + '%' OR j.[strSource] LIKE '%' + @SearchText + '%' OR j.[strComment] LIKE '%' + @SearchText + '%');
+    DECLARE @sql nvarchar(max) = N'SELECT * FROM #j ORDER BY [blnIsReversed], ' + QUOTENAME(ISNULL(NULLIF(@OrderByField, ''), 'dteJournalDate'));
+    EXEC sp_executesql @sql;
+END
+GO
+
+-- ===================== Journal entries report (010 DAL.25, 001 ucRptJournalEnt) =====================
+-- The highest journal number of the current year, last year and the history years.
+CREATE PROCEDURE [dbo].[SPRptBusinessLogicOnLoaded_1_1]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL((SELECT MAX([lngJourID]) FROM [dbo].[tblJournal]), 0) AS [lngMaxJourID], ISNULL((SELECT MAX([lngJourID]) FROM [dbo].[tblJournalLY]), 0) AS [lngMaxJourIDLY],
+        ISNULL((SELECT MAX([lngJourID]) FROM [dbo].[tblJournalHist]), 0) AS [lngMaxJourIDHist];
+END
+GO
+
+-- Journal lines in the date range (or the journal number range), of every entry type or only
+-- the type of the option chosen (@aecjet_* carry each option's entry type).
+CREATE PROCEDURE [dbo].[SPRptJournalEntLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQJourStart decimal(18,0) = 0,
+    @SQJourEnd decimal(18,0) = 0,
+    @optALL_IsChecked bit = 1,
+    @optGeneral_IsChecked bit = 0,
+    @optInventoryAdj_IsChecked bit = 0,
+    @optPayments_IsChecked bit = 0,
+    @optPurchases_IsChecked bit = 0,
+    @optReceipts_IsChecked bit = 0,
+    @optRecon_IsChecked bit = 0,
+    @optSales_IsChecked bit = 0,
+    @optRecPayJournal_IsChecked bit = 0,
+    @aecjet_General int = NULL,
+    @aecjet_InventoryAdjustments int = NULL,
+    @aecjet_Payments int = NULL,
+    @aecjet_PurchaseInvoices int = NULL,
+    @aecjet_Receipts int = NULL,
+    @aecjet_BankReconEntries int = NULL,
+    @aecjet_SalesInvoices int = NULL,
+    @aecjet_ReceiptPaymentJournal int = NULL,
+    @optDateRange_IsChecked bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @type int = CASE WHEN ISNULL(@optALL_IsChecked, 0) = 1 THEN NULL
+        WHEN @optGeneral_IsChecked = 1 THEN @aecjet_General WHEN @optInventoryAdj_IsChecked = 1 THEN @aecjet_InventoryAdjustments
+        WHEN @optPayments_IsChecked = 1 THEN @aecjet_Payments WHEN @optPurchases_IsChecked = 1 THEN @aecjet_PurchaseInvoices
+        WHEN @optReceipts_IsChecked = 1 THEN @aecjet_Receipts WHEN @optRecon_IsChecked = 1 THEN @aecjet_BankReconEntries
+        WHEN @optSales_IsChecked = 1 THEN @aecjet_SalesInvoices WHEN @optRecPayJournal_IsChecked = 1 THEN @aecjet_ReceiptPaymentJournal END;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT j.[dteJournalDate], j.[lngJourID], ISNULL(j.[strSource], '') AS [strSource], ISNULL(e.[strComment], '') AS [strComment], e.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc],
+            CAST(ISNULL(e.[decDebits], 0) AS decimal(19,4)) AS [decDebits], CAST(ISNULL(e.[decCredits], 0) AS decimal(19,4)) AS [decCredits], e.[strFormula]
+        FROM [dbo].[tblJournalHist] j
+        INNER JOIN [dbo].[tblJournalEntHist] e ON e.[lngJourID] = j.[lngJourID] AND e.[uidYearID] = j.[uidYearID]
+        LEFT JOIN [dbo].[tblAccountsHist] a ON a.[intGLNumber] = e.[intGLNumber] AND a.[uidYearID] = j.[uidYearID]
+        WHERE j.[uidYearID] = @SQuidYearID AND ((ISNULL(@optDateRange_IsChecked, 1) = 1 AND j.[dteJournalDate] BETWEEN @SQStart AND @SQEnd) OR (ISNULL(@optDateRange_IsChecked, 1) = 0 AND j.[lngJourID] BETWEEN @SQJourStart AND @SQJourEnd))
+          AND (@type IS NULL OR j.[intEntryType] = @type)
+        ORDER BY j.[lngJourID], e.[intLineNum];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT j.[dteJournalDate], j.[lngJourID], ISNULL(j.[strSource], '') AS [strSource], ISNULL(e.[strComment], '') AS [strComment], e.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc],
+            CAST(ISNULL(e.[decDebits], 0) AS decimal(19,4)) AS [decDebits], CAST(ISNULL(e.[decCredits], 0) AS decimal(19,4)) AS [decCredits], e.[strFormula]
+        FROM [dbo].[tblJournalLY] j
+        INNER JOIN [dbo].[tblJournalEntLY] e ON e.[lngJourID] = j.[lngJourID]
+        LEFT JOIN [dbo].[tblAccountsLY] a ON a.[intGLNumber] = e.[intGLNumber]
+        WHERE ((ISNULL(@optDateRange_IsChecked, 1) = 1 AND j.[dteJournalDate] BETWEEN @SQStart AND @SQEnd) OR (ISNULL(@optDateRange_IsChecked, 1) = 0 AND j.[lngJourID] BETWEEN @SQJourStart AND @SQJourEnd))
+          AND (@type IS NULL OR j.[intEntryType] = @type)
+        ORDER BY j.[lngJourID], e.[intLineNum];
+    ELSE
+        SELECT j.[dteJournalDate], j.[lngJourID], ISNULL(j.[strSource], '') AS [strSource], ISNULL(e.[strComment], '') AS [strComment], e.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc],
+            CAST(ISNULL(e.[decDebits], 0) AS decimal(19,4)) AS [decDebits], CAST(ISNULL(e.[decCredits], 0) AS decimal(19,4)) AS [decCredits], e.[strFormula]
+        FROM [dbo].[tblJournal] j
+        INNER JOIN [dbo].[tblJournalEnt] e ON e.[lngJourID] = j.[lngJourID]
+        LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+        WHERE ((ISNULL(@optDateRange_IsChecked, 1) = 1 AND j.[dteJournalDate] BETWEEN @SQStart AND @SQEnd) OR (ISNULL(@optDateRange_IsChecked, 1) = 0 AND j.[lngJourID] BETWEEN @SQJourStart AND @SQJourEnd))
+          AND (@type IS NULL OR j.[intEntryType] = @type)
+        ORDER BY j.[lngJourID], e.[intLineNum];
+END
+GO
+
+-- ===================== Account pick lists of the ledger reports (010 DAL.25, 001 ucRptGeneral / ucRptCashBook) =====================
+-- Number, description, how many users the account is restricted to (none counted when the user
+-- may see every account) and the given user when listed; searched with a LIKE pattern on number or description.
+-- All accounts of the year.
+CREATE PROCEDURE [dbo].[SPRptGeneralRefreshForm_1]
+    @oAcctSec_GLAccountAccess bit = 0,
+    @chkInactive_IsChecked bit = 0,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQstrUserName nvarchar(255) = NULL,
+    @SQSearchBy nvarchar(255) = NULL,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT a.[intGLNumber], a.[strDesc],
+            CAST(CASE WHEN ISNULL(@oAcctSec_GLAccountAccess, 0) = 1 THEN 0 ELSE (SELECT COUNT(*) FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber]) END AS int) AS [intSecCount],
+            ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber] AND s.[strUserName] = @SQstrUserName), '') AS [strUserName]
+        FROM [dbo].[tblAccountsHist] a
+        WHERE (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0) AND a.[uidYearID] = @SQuidYearID
+          AND (@SQSearchBy IS NULL OR a.[intGLNumber] LIKE @SQSearchBy OR a.[strDesc] LIKE @SQSearchBy)
+        ORDER BY a.[intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT a.[intGLNumber], a.[strDesc],
+            CAST(CASE WHEN ISNULL(@oAcctSec_GLAccountAccess, 0) = 1 THEN 0 ELSE (SELECT COUNT(*) FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber]) END AS int) AS [intSecCount],
+            ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber] AND s.[strUserName] = @SQstrUserName), '') AS [strUserName]
+        FROM [dbo].[tblAccountsLY] a
+        WHERE (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0)
+          AND (@SQSearchBy IS NULL OR a.[intGLNumber] LIKE @SQSearchBy OR a.[strDesc] LIKE @SQSearchBy)
+        ORDER BY a.[intGLNumber];
+    ELSE
+        SELECT a.[intGLNumber], a.[strDesc],
+            CAST(CASE WHEN ISNULL(@oAcctSec_GLAccountAccess, 0) = 1 THEN 0 ELSE (SELECT COUNT(*) FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber]) END AS int) AS [intSecCount],
+            ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber] AND s.[strUserName] = @SQstrUserName), '') AS [strUserName]
+        FROM [dbo].[tblAccounts] a
+        WHERE (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0)
+          AND (@SQSearchBy IS NULL OR a.[intGLNumber] LIKE @SQSearchBy OR a.[strDesc] LIKE @SQSearchBy)
+        ORDER BY a.[intGLNumber];
+END
+GO
+
+-- The bank accounts of the year (not current earnings, groups below 3).
+CREATE PROCEDURE [dbo].[SPRptCashBookRefreshForm_1]
+    @oAcctSec_GLAccountAccess bit = 0,
+    @chkInactive_IsChecked bit = 0,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQstrUserName nvarchar(255) = NULL,
+    @SQSearchBy nvarchar(255) = NULL,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT a.[intGLNumber], a.[strDesc],
+            CAST(CASE WHEN ISNULL(@oAcctSec_GLAccountAccess, 0) = 1 THEN 0 ELSE (SELECT COUNT(*) FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber]) END AS int) AS [intSecCount],
+            ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber] AND s.[strUserName] = @SQstrUserName), '') AS [strUserName]
+        FROM [dbo].[tblAccountsHist] a
+        WHERE (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0) AND a.[uidYearID] = @SQuidYearID AND ISNULL(a.[bitBank], 0) = 1 AND ISNULL(a.[bitLinkCEarnings], 0) = 0 AND ISNULL(a.[intGroupCode], 0) < 3
+          AND (@SQSearchBy IS NULL OR a.[intGLNumber] LIKE @SQSearchBy OR a.[strDesc] LIKE @SQSearchBy)
+        ORDER BY a.[intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT a.[intGLNumber], a.[strDesc],
+            CAST(CASE WHEN ISNULL(@oAcctSec_GLAccountAccess, 0) = 1 THEN 0 ELSE (SELECT COUNT(*) FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber]) END AS int) AS [intSecCount],
+            ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber] AND s.[strUserName] = @SQstrUserName), '') AS [strUserName]
+        FROM [dbo].[tblAccountsLY] a
+        WHERE (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0) AND ISNULL(a.[bitBank], 0) = 1 AND ISNULL(a.[bitLinkCEarnings], 0) = 0 AND ISNULL(a.[intGroupCode], 0) < 3
+          AND (@SQSearchBy IS NULL OR a.[intGLNumber] LIKE @SQSearchBy OR a.[strDesc] LIKE @SQSearchBy)
+        ORDER BY a.[intGLNumber];
+    ELSE
+        SELECT a.[intGLNumber], a.[strDesc],
+            CAST(CASE WHEN ISNULL(@oAcctSec_GLAccountAccess, 0) = 1 THEN 0 ELSE (SELECT COUNT(*) FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber]) END AS int) AS [intSecCount],
+            ISNULL((SELECT TOP 1 s.[strUserName] FROM [dbo].[tblAccountsSec] s WHERE s.[intGLNumber] = a.[intGLNumber] AND s.[strUserName] = @SQstrUserName), '') AS [strUserName]
+        FROM [dbo].[tblAccounts] a
+        WHERE (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0) AND ISNULL(a.[bitBank], 0) = 1 AND ISNULL(a.[bitLinkCEarnings], 0) = 0 AND ISNULL(a.[intGroupCode], 0) < 3
+          AND (@SQSearchBy IS NULL OR a.[intGLNumber] LIKE @SQSearchBy OR a.[strDesc] LIKE @SQSearchBy)
+        ORDER BY a.[intGLNumber];
+END
+GO
+
+-- ===================== Centers list (010 DAL, 001 ucRptListCenters) =====================
+-- The centers of this year or last year: their five levels and whether revenue and expense
+-- budgets are kept, and whether the center is inactive.
+CREATE PROCEDURE [dbo].[SPRptListCentersLoadQuery_1]
+    @SQCurrentYear_IsChecked bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@SQCurrentYear_IsChecked, 1) = 1
+        SELECT ISNULL([strLvl1], '') AS [strLvl1], ISNULL([strLvl2], '') AS [strLvl2], ISNULL([strLvl3], '') AS [strLvl3], ISNULL([strLvl4], '') AS [strLvl4], ISNULL([strLvl5], '') AS [strLvl5],
+            CAST(ISNULL([bitBudgetR], 0) AS bit) AS [bitBudgetR], CAST(ISNULL([bitBudgetE], 0) AS bit) AS [bitBudgetE], CAST(ISNULL([bitInactive], 0) AS bit) AS [bitInactive]
+        FROM [dbo].[tblCenters] ORDER BY [strLvl1], [strLvl2], [strLvl3], [strLvl4], [strLvl5];
+    ELSE
+        SELECT ISNULL([strLvl1], '') AS [strLvl1], ISNULL([strLvl2], '') AS [strLvl2], ISNULL([strLvl3], '') AS [strLvl3], ISNULL([strLvl4], '') AS [strLvl4], ISNULL([strLvl5], '') AS [strLvl5],
+            CAST(ISNULL([bitBudgetR], 0) AS bit) AS [bitBudgetR], CAST(ISNULL([bitBudgetE], 0) AS bit) AS [bitBudgetE], CAST(ISNULL([bitInactive], 0) AS bit) AS [bitInactive]
+        FROM [dbo].[tblCentersLY] ORDER BY [strLvl1], [strLvl2], [strLvl3], [strLvl4], [strLvl5];
+END
+GO
+
+-- ===================== Company upgrade step (001 frmMain upgrade, 010 DAL) =====================
+-- Upgrading a company widens the account-number columns of the tables that hold one to text;
+-- in a database made by this script they are nvarchar(50) already, so nothing is left to change.
+CREATE PROCEDURE [dbo].[prGLAccountNumberColumnRelatedTables_Update]
+AS
+BEGIN
+    SET NOCOUNT ON;
+END
+GO
+
+-- ===================== Short income statement (010 DAL, 001 ucRptIncomeMini) =====================
+-- The income statement accounts (types 4 and up) with opening balance and class.
+CREATE PROCEDURE [dbo].[SPRptIncomeMiniLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccountsHist] WHERE [intAccType] >= 4 AND [uidYearID] = @SQuidYearID ORDER BY [intAccType], [intAccClass], [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccountsLY] WHERE [intAccType] >= 4 ORDER BY [intAccType], [intAccClass], [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccounts] WHERE [intAccType] >= 4 ORDER BY [intAccType], [intAccClass], [intGLNumber];
+END
+GO
+
+-- What was posted to each account between the two dates.
+CREATE PROCEDURE [dbo].[SPRptIncomeMiniLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQStart datetime,
+    @SQFinish datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_2] @optCurrentYear_IsChecked, @optPreviousYear_IsChecked, @optHistoryYear_IsChecked, @SQStart, @SQFinish, @SQuidYearID;
+END
+GO
+
+-- The revenue accounts (type 4) to pick from.
+CREATE PROCEDURE [dbo].[SPRptIncomeMiniRefreshForm_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @chkInactive_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc] FROM [dbo].[tblAccountsHist]
+        WHERE [intAccType] = 4 AND (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL([bitInactive], 0) = 0) AND [uidYearID] = @SQuidYearID ORDER BY [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc] FROM [dbo].[tblAccountsLY]
+        WHERE [intAccType] = 4 AND (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL([bitInactive], 0) = 0) ORDER BY [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc] FROM [dbo].[tblAccounts]
+        WHERE [intAccType] = 4 AND (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL([bitInactive], 0) = 0) ORDER BY [intGLNumber];
+END
+GO
+
+-- The expense accounts (type 5) to pick from.
+CREATE PROCEDURE [dbo].[SPRptIncomeMiniRefreshForm_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @chkInactive_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc] FROM [dbo].[tblAccountsHist]
+        WHERE [intAccType] = 5 AND (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL([bitInactive], 0) = 0) AND [uidYearID] = @SQuidYearID ORDER BY [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc] FROM [dbo].[tblAccountsLY]
+        WHERE [intAccType] = 5 AND (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL([bitInactive], 0) = 0) ORDER BY [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc] FROM [dbo].[tblAccounts]
+        WHERE [intAccType] = 5 AND (ISNULL(@chkInactive_IsChecked, 0) = 1 OR ISNULL([bitInactive], 0) = 0) ORDER BY [intGLNumber];
+END
+GO
+
+-- ===================== Department trial balance start-up (010 DAL, 001 ucRptListTrialBalDept) =====================
+-- The active currencies (code, name, whether it is the home currency) for the report's choice.
+CREATE PROCEDURE [dbo].[SPRptBusinessLogicOnLoaded_3]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strCurrency], ISNULL([strCurrName], [strCurrency]) AS [strCurrName], CAST(ISNULL([bitHome], 0) AS bit) AS [bitHome]
+    FROM [dbo].[tblCurrency] WHERE ISNULL([bitInactive], 0) = 0 ORDER BY [strCurrency];
+END
+GO
+

@@ -493,15 +493,17 @@ VALUES ('Administrator', 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1);
 GO
 
 -- Accounts: intAccType 1 assets, 2 liabilities, 3 equity, 4 income, 5 expenses.
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitBank, bitDefBank, bitIsLinkedAccount, bitRecon) VALUES ('1000', 'Bank Account', 1, 1, 1, 'ZAR', 1, 1, 1, 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitBank, bitDefBank, bitIsLinkedAccount, bitRecon) VALUES ('1000', 'Bank Account', 1, 1, 2, 'ZAR', 1, 1, 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAR, bitIsLinkedAccount) VALUES ('1100', 'Accounts Receivable', 1, 1, 1, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitInventory) VALUES ('1200', 'Inventory', 1, 1, 1, 'ZAR', 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 1, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 11, 'ZAR', 1, 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('2400', 'VAT Output', 2, 1, 11, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkREarnings, bitIsLinkedAccount) VALUES ('3000', 'Retained Earnings', 3, 1, 21, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkCEarnings, bitIsLinkedAccount) VALUES ('3100', 'Current Earnings', 3, 1, 21, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('4000', 'Sales', 4, 1, 30, 'ZAR');
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 42, 'ZAR');
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 43, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 40, 'ZAR');
 GO
 
 INSERT INTO tblCustomers (strCustName, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
@@ -523,4 +525,12 @@ INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, st
 VALUES ('INSTALL', 'Installation', 4, 'GEN', '4000', 'Hour', 'Hour', 'Hour', 1, 1, 0, 0, GETDATE());
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, decPrice, bitPreferred) VALUES ('WIDGET', 'Acme Supplies', 'AC-W1', 'Widget', 10, 1);
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, decPrice, bitPreferred) VALUES ('GADGET', 'Acme Supplies', 'AC-G1', 'Gadget', 25, 1);
+GO
+
+-- Value added tax: one definition (input and output accounts) and the standard-rated and exempt codes for all journals.
+INSERT INTO tblTaxDef (strTaxName, intPurchAcct, intSalesAcct, dteSystemDate) VALUES ('VAT', '1400', '2400', GETDATE());
+INSERT INTO tblTaxCodes (strTaxCode, strDescription, intAllowedJournals) VALUES ('S', 'Standard rate', 0);
+INSERT INTO tblTaxCodes (strTaxCode, strDescription, intAllowedJournals) VALUES ('E', 'Exempt', 0);
+INSERT INTO tblTaxCodeExt (strTaxCode, strTaxName, decRate, bitIncluded, intStatus) VALUES ('S', 'VAT', 15, 0, 0);
+INSERT INTO tblTaxCodeExt (strTaxCode, strTaxName, decRate, bitIncluded, intStatus) VALUES ('E', 'VAT', 0, 0, 2);
 GO
