@@ -4,8 +4,8 @@ Option Explicit On
 Namespace My
 
     ''' <summary>
-    ''' The program's user settings (My.Settings). It declares none of its own yet; with
-    ''' SaveMySettingsOnExit set, they are saved when the application shuts down.
+    ''' The program's settings (My.Settings). With SaveMySettingsOnExit set, the user settings are
+    ''' saved when the application shuts down.
     ''' </summary>
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "11.0.0.0"),
@@ -37,6 +37,20 @@ Namespace My
                     End SyncLock
                 End If
                 Return defaultInstance
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The address of the SMS gateway web service (SMSGATE.SendSMS), from the program's .config
+        ''' file (applicationSettings); empty when none is set.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public ReadOnly Property Palladium_Enterprise_SMSGATE_SendSMS() As String
+            Get
+                Return CType(Me("Palladium_Enterprise_SMSGATE_SendSMS"), String)
             End Get
         End Property
     End Class

@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmCrystalViewerCR
 
     Private cReport As ReportDocument

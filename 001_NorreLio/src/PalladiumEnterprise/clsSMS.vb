@@ -51,7 +51,7 @@ Public Class clSMSReplies : Inherits CollectionBase
         Return ReplyObj
     End Function
 
-    Default Public ReadOnly Property Reply(ByVal Index As Integer) As clSMSReply
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As clSMSReply
         Get
             Return CType(InnerList.Item(Index), clSMSReply)
         End Get

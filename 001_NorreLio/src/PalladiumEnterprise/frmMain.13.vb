@@ -19,6 +19,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         mSystemVariables.MainForm = Me
         Me.Text = Application.ProductName
+        mThreadB.StartThreadB()
         Try
             ' Without an install key the user chooses: evaluation (Abort), registration or
             ' activation, by phone (Ignore) or exit. Registration stores the licence where clProdSet
@@ -375,6 +376,22 @@ Partial Public Class frmMain
         Next
         Return intCount
     End Function
+
+    ''' <summary>
+    ''' Opens a custom report (tblCustRpt's Location: a Crystal report file) in the report viewer,
+    ''' which closes the report with its window. The module panels open Excel files themselves.
+    ''' </summary>
+    Public Sub LoadCustomReport(ByVal strReportFile As String)
+        Try
+            Dim rpCustom As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            rpCustom.Load(strReportFile, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
+            Dim frmViewer As New frmCrystalViewerCR(rpCustom)
+            frmViewer.Text = System.IO.Path.GetFileNameWithoutExtension(strReportFile)
+            frmViewer.Show()
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
 
     ''' <summary>Shows the side and bottom panels around the module panel.</summary>
     Private Sub ExpandFrames()

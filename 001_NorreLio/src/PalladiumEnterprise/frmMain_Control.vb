@@ -13,6 +13,9 @@ Partial Public Class frmMain_Control
     Inherits System.Windows.Forms.Form
 
     Public DefaultOptions As CoOptEntity
+    ' The company's purchase-order approval limits, read from tblCoOpts on load.
+    Private blnPOApprovalsVenLimitEnable As Boolean
+    Private blnPOApprovalsDocLimit As Boolean
     ''' <summary>
     ''' Runs once on load: picks a font size for the screen DPI, renames entries to the company's
     ''' terms, then removes entries the current user may not use. Every removal looks items up by

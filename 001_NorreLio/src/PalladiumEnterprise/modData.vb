@@ -1547,7 +1547,7 @@ Public Class clSMS
         InnerList.Add(MessageObject)
     End Sub
 
-    Default Public ReadOnly Property Messages(ByVal Index As Integer) As clSMSMessage
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As clSMSMessage
         Get
             ' An Index outside 0 to Count - 1 throws ArgumentOutOfRangeException.
             Return DirectCast(InnerList(Index), clSMSMessage)

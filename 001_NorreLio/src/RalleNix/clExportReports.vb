@@ -13,7 +13,7 @@ Imports System.IO
 Imports DevExpress.Pdf
 
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class clExportReports
 
     Public Enum EnumPasswordType
@@ -74,7 +74,7 @@ Public Class clExportReports
 
                     If (Not String.IsNullOrWhiteSpace(encStr)) Then
                         Try
-                            Return EncryptionHelper.DecryptString(encStr, Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
+                            Return EncryptionHelper.DecryptString(encStr, Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
                         Catch ex As System.Exception
                             ' An undecryptable stored value makes the party name itself the
                             ' password.

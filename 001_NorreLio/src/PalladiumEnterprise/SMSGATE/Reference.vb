@@ -348,4 +348,18 @@ Namespace NorreLio.PalladiumEnterprise.SMSGATE
             End Get
         End Property
     End Class
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2046.0")>  _
+    Public Delegate Sub CheckCreditsCompletedEventHandler(ByVal sender As Object, ByVal e As CheckCreditsCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2046.0")>  _
+    Public Delegate Sub SentDatasetCompletedEventHandler(ByVal sender As Object, ByVal e As SentDatasetCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2046.0")>  _
+    Public Delegate Sub RepliesDatasetCompletedEventHandler(ByVal sender As Object, ByVal e As RepliesDatasetCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2046.0")>  _
+    Public Delegate Sub BulkSMSCompletedEventHandler(ByVal sender As Object, ByVal e As BulkSMSCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2046.0")>  _
+    Public Delegate Sub SingleSMSCompletedEventHandler(ByVal sender As Object, ByVal e As SingleSMSCompletedEventArgs)
 End Namespace

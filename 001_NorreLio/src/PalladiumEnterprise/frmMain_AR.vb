@@ -1,0 +1,27 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' The Accounts Receivable panel that frmMain and the landing page show in their main area. Each menu and
+''' report item's Tag names the form it opens.
+''' </summary>
+Public Class frmMain_AR
+    Private Sub lvwMenu_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMenu.DoubleClick
+        If Me.lvwMenu.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            Me.txtFocus.Focus()
+            OpenModuleForm(CType(Me.lvwMenu.SelectedItems(0).Tag, String))
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+    Private Sub lvwReports_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwReports.DoubleClick
+        If Me.lvwReports.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            OpenModuleForm(CType(Me.lvwReports.SelectedItems(0).Tag, String))
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,36 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' The General Ledger panel that frmMain and the landing page show in their main area. Each menu and
+''' report item's Tag names the form it opens.
+''' </summary>
+Public Class frmMain_Ledger
+    ''' <summary>
+    ''' The account sets (aReport, aReportExport) and journal codes (aReport1, aReportJExport) reports
+    ''' that the report viewer reloads and exports; IsRedo tells a rerun from the first run.
+    ''' </summary>
+    Public aReport As GrapeCity.ActiveReports.SectionReport
+    Public aReport1 As GrapeCity.ActiveReports.SectionReport
+    Public aReportExport As GrapeCity.ActiveReports.SectionReport
+    Public aReportJExport As GrapeCity.ActiveReports.SectionReport
+    Public IsRedo As Boolean = False
+    Private Sub lvwMenu_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMenu.DoubleClick
+        If Me.lvwMenu.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            Me.txtFocus.Focus()
+            OpenModuleForm(CType(Me.lvwMenu.SelectedItems(0).Tag, String))
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+    Private Sub lvwReports_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwReports.DoubleClick
+        If Me.lvwReports.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            OpenModuleForm(CType(Me.lvwReports.SelectedItems(0).Tag, String))
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+End Class
+End Namespace
