@@ -45,10 +45,19 @@ namespace Palladium.Entities
 
     public partial class ImageDataEntity : BaseEntity
     {
+        public ImageDataEntity()
+        {
+        }
+
+        public ImageDataEntity(byte[] imageByte)
+        {
+            _imageByte = imageByte;
+        }
+
         private int _imageID;
         public int ImageID { get => _imageID; set => Set(ref _imageID, value); }
-        private byte _imageByte;
-        public byte ImageByte { get => _imageByte; set => Set(ref _imageByte, value); }
+        private byte[] _imageByte;
+        public byte[] ImageByte { get => _imageByte; set => Set(ref _imageByte, value); }
         private bool _isDefaultImage;
         public bool IsDefaultImage { get => _isDefaultImage; set => Set(ref _isDefaultImage, value); }
     }
@@ -1451,8 +1460,8 @@ namespace Palladium.Entities
         public List<ImageDataEntity> ImageGroup { get => _imageGroup; set => Set(ref _imageGroup, value); }
         private int _imageID;
         public int ImageID { get => _imageID; set => Set(ref _imageID, value); }
-        private byte _imageData;
-        public byte ImageData { get => _imageData; set => Set(ref _imageData, value); }
+        private byte[] _imageData;
+        public byte[] ImageData { get => _imageData; set => Set(ref _imageData, value); }
         private bool _isDefaultImage;
         public bool IsDefaultImage { get => _isDefaultImage; set => Set(ref _isDefaultImage, value); }
         private bool _isImageLoaded;
@@ -3049,6 +3058,18 @@ namespace Palladium.Entities
 
     public partial class OptFieldValueEntity : BaseEntity
     {
+        private string _field;
+        public string Field { get => _field; set => Set(ref _field, value); }
+        private string _caption;
+        public string Caption { get => _caption; set => Set(ref _caption, value); }
+        private bool _isMandatory;
+        public bool IsMandatory { get => _isMandatory; set => Set(ref _isMandatory, value); }
+        private int _type;
+        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _value;
+        public string Value { get => _value; set => Set(ref _value, value); }
+        private List<string> _listValues;
+        public List<string> ListValues { get => _listValues; set => Set(ref _listValues, value); }
     }
 
     public partial class OptFieldsEntity : BaseEntity

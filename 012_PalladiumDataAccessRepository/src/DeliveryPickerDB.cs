@@ -7,7 +7,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.Linq;
 using System.Threading.Tasks;
-using static Palladium.Entities.CommonEntity;
+using Palladium.Entities.CommonEntity;
 
 namespace Palladium.DataAccess.Repository
 {

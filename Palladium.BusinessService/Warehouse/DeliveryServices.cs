@@ -17,10 +17,13 @@ namespace Palladium.BusinessService.Warehouse
         /// <summary>"Driver", "Route" or "Vehicle".</summary>
         protected abstract string One { get; }
 
+        /// <summary>Columns named otherwise than the entity's properties ("column=Property,…").</summary>
+        protected virtual string Map => null;
+
         private string Table => "tblDelivery" + List;
         private string Code => "strDel" + One + "Code";
 
-        protected IEnumerable<T> Rows<T>() where T : new() => Query<T>("SELECT * FROM " + Table + " ORDER BY " + Code);
+        protected IEnumerable<T> Rows<T>() where T : new() => Query<T>("SELECT * FROM " + Table + " ORDER BY " + Code, null, Map);
 
         protected IEnumerable<OptFieldsEntity> OptFields()
         {
@@ -35,17 +38,17 @@ namespace Palladium.BusinessService.Warehouse
             return Query<T>("SELECT " + Code + ", strFileName, dteModified AS DateModified, strType, intSize, strUserName, bitEnc AS IsEncrypted, imgFile FROM " + Table + "F WHERE " + Code + " = @SQCode ORDER BY strFileName", new { SQCode = code });
         }
 
-        /// <summary>Writes the row (added, or updated from the old code) and replaces its files.</summary>
-        protected string Save(object row, string code, IEnumerable<FileRow> files, string oldCode)
+        /// <summary>Writes the row (added, or updated from the old code) and replaces its files; then what more the list keeps with it.</summary>
+        protected string Save(object row, string code, IEnumerable<FileRow> files, string oldCode, Action<Db> more = null)
         {
             using (var db = Open(true))
             {
                 if (oldCode == null)
-                    db.Insert(Table, row);
+                    db.Insert(Table, row, Map);
                 else
                 {
                     db.Execute("UPDATE " + Table + " SET " + Code + " = @SQCode WHERE " + Code + " = @SQOld", new { SQCode = code, SQOld = oldCode });
-                    db.Upsert(Table, Code, row);
+                    db.Upsert(Table, Code, row, Map);
                 }
                 db.Execute("DELETE FROM " + Table + "F WHERE " + Code + " = @SQCode", new { SQCode = code });
                 foreach (var file in files)
@@ -53,6 +56,7 @@ namespace Palladium.BusinessService.Warehouse
                     db.Execute("INSERT INTO " + Table + "F (" + Code + ", strFileName, dteModified, strType, intSize, strUserName, bitEnc, imgFile) VALUES (@SQCode, @strFileName, @dteModified, @strType, @intSize, @strUserName, @bitEnc, @imgFile)",
                         new { SQCode = code, strFileName = file.FileName, dteModified = file.Modified, strType = file.Type.ToString(), intSize = file.Size, strUserName = file.UserName, bitEnc = file.Encrypted, imgFile = string.IsNullOrEmpty(file.Image) ? null : Convert.FromBase64String(file.Image) });
                 }
+                more?.Invoke(db);
                 db.Commit();
             }
             return Success;

@@ -313,10 +313,10 @@ namespace Palladium.Entities.PointOfSale
 
     public partial class OfflineCustomerDTEntity : BaseEntity
     {
-        private ObservableCollection<CustomerEntity> _customerData;
-        public ObservableCollection<CustomerEntity> CustomerData { get => _customerData; set => Set(ref _customerData, value); }
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private string _customerData;
+        public string CustomerData { get => _customerData; set => Set(ref _customerData, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
     }
 
     public partial class OfflineDrawersDTEntity : BaseEntity

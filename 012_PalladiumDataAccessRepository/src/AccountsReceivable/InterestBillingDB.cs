@@ -10,7 +10,6 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
 using System.Threading.Tasks;
-using ServiceResponse = Palladium.Common.Utilities.ServiceResponse;
 
 
 namespace Palladium.DataAccess.Repository.AccountsReceivable

@@ -9,7 +9,6 @@ using System.Collections.Generic;
 using System.Data;
 using System.Data.SqlClient;
 using System.Threading.Tasks;
-using ServiceResponse = Palladium.Common.Utilities.ServiceResponse;
 
 namespace Palladium.DataAccess.Repository.AccountsReceivable
 {

@@ -10,7 +10,6 @@ using Palladium.Common;
 using Palladium.Entities;
 using Palladium.Entities.CommonEntity;
 using System.Threading.Tasks;
-using Palladium.Common.Utilities;
 
 namespace Palladium.DataAccess.Repository.AccountsReceivable
 {
