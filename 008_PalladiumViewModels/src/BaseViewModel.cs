@@ -1,5 +1,4 @@
 using GalaSoft.MvvmLight;
-using ViewModelBase = GalaSoft.MvvmLight.ViewModelBase;
 using Palladium.Common;
 using Palladium.DataAccess.Repository;
 using Palladium.Entities;

@@ -13,7 +13,6 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data;
 using System.Windows;
-using DataErrorInfo = Palladium.CustomControls.DataErrorInfo;
 using PalReportViewerTask = Palladium.ViewModels.ReportViewer.ActiveReportViewerViewModel;
 using Palladium.DataAccess.Repository.Workshop;
 

@@ -10,6 +10,7 @@ using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.CustomControls;
 using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
+using CashGuardAPI = Palladium.ViewModels.HelperClasses.CashGuardIntegration.CashGuardAPI;
 using NorreLio.Palladium.Common.Tax;
 
 namespace Palladium.ViewModels

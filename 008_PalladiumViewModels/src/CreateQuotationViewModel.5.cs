@@ -21,7 +21,6 @@ using System.Windows.Documents;
 using System.Windows.Forms;
 using static Palladium.Common.Enums.EnumHelper;
 using Application = System.Windows.Application;
-using MessageBox = Palladium.CustomControls.MessageBox;
 
 namespace Palladium.ViewModels
 {

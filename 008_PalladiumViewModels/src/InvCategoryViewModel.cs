@@ -18,6 +18,7 @@ using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities.Sales;
 using Palladium.Reports;
 using System.Windows;
+using Palladium.ViewModels.Summary;
 namespace Palladium.ViewModels
 {
     /// <summary>

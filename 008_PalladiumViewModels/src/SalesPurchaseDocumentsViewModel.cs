@@ -8,7 +8,6 @@ using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.ObjectModel;
 using System.Linq;
-using static Palladium.CustomControls.NewMessageBox;
 
 namespace Palladium.ViewModels
 {

@@ -8,6 +8,7 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.Yodlee;
 using Palladium.Entities.Yodlee;
 using Palladium.Entities.YodleeEntities;
+using Palladium.ViewModels.YodleeIntegrationService;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -211,11 +212,6 @@ namespace Palladium.ViewModels
             cancellationToken.ThrowIfCancellationRequested();
         }
 
-        private static bool HasUsableLoginUrl(Provider provider)
-        {
-            return IsHttpUrl(provider?.loginUrl);
-        }
-
         private static bool HasUsableLoginUrl(YodleeIntegrationService.Provider provider)
         {
             return IsHttpUrl(provider?.loginUrl);
@@ -355,7 +351,7 @@ namespace Palladium.ViewModels
                     out var normalizedProviderAccountId)
                 || normalizedProviderAccountId <= 0)
             {
-                throw new ArgumentException("The provider account identifier is invalid.", nameof(providerAccountId));
+                throw new System.ArgumentException("The provider account identifier is invalid.", nameof(providerAccountId));
             }
 
             // The key is re-formatted from the parsed int so that equivalent spellings share one
@@ -1168,7 +1164,7 @@ namespace Palladium.ViewModels
                             null,
                             null,
                             cancellationToken);
-                        if (submittingUpdate.Outcome != UpdateYodleeLinkAttemptOutcome.Updated)
+                        if (submittingUpdate.Outcome != YodleeLinkAttemptUpdateOutcome.Updated)
                         {
                             return YodleeBankLinkResult.Pending(
                                 "Another bank-link operation is already continuing this attempt.");
@@ -1230,8 +1226,7 @@ namespace Palladium.ViewModels
                         "account-link",
                         exception,
                         YodleeDiagnosticDataShape.Credentials,
-                        responseItemCount: null,
-                        secondaryDataShape: YodleeDiagnosticDataShape.ProviderAccountStatus);
+                        outputShape: YodleeDiagnosticDataShape.ProviderAccountStatus);
                     if (showErrors)
                         ErrorDialog.ShowDialog(exception, false);
                     return YodleeBankLinkResult.NoResult();
@@ -1312,7 +1307,7 @@ namespace Palladium.ViewModels
                         null,
                         null,
                         cancellationToken);
-                    if (expireUpdate.Outcome == UpdateYodleeLinkAttemptOutcome.Updated)
+                    if (expireUpdate.Outcome == YodleeLinkAttemptUpdateOutcome.Updated)
                         return null;
                 }
 
@@ -1349,7 +1344,7 @@ namespace Palladium.ViewModels
                     linkedAccountDetailsModel,
                     null,
                     cancellationToken);
-                if (expireUpdate.Outcome == UpdateYodleeLinkAttemptOutcome.Updated)
+                if (expireUpdate.Outcome == YodleeLinkAttemptUpdateOutcome.Updated)
                     return null;
 
                 return YodleeBankLinkResult.Pending(
@@ -1469,7 +1464,7 @@ namespace Palladium.ViewModels
                     cancellationToken);
                 // A losing update means another operation moved the attempt. Unless that one is
                 // inside its MFA lease, the current status is reloaded and evaluated again.
-                if (challengeUpdate.Outcome != UpdateYodleeLinkAttemptOutcome.Updated)
+                if (challengeUpdate.Outcome != YodleeLinkAttemptUpdateOutcome.Updated)
                 {
                     attempt = challengeUpdate.Attempt ?? attempt;
                     if (HasActiveMfaSubmissionLease(attempt))
@@ -1519,7 +1514,7 @@ namespace Palladium.ViewModels
                     linkedAccountDetailsModel,
                     challengeFingerprint,
                     cancellationToken);
-                if (submittingUpdate.Outcome != UpdateYodleeLinkAttemptOutcome.Updated)
+                if (submittingUpdate.Outcome != YodleeLinkAttemptUpdateOutcome.Updated)
                 {
                     attempt = submittingUpdate.Attempt ?? attempt;
                     if (HasActiveMfaSubmissionLease(attempt))
@@ -1651,7 +1646,7 @@ namespace Palladium.ViewModels
 
             // Any outcome other than Updated means another writer changed the attempt since this
             // version was read.
-            if (update.Outcome != UpdateYodleeLinkAttemptOutcome.Updated)
+            if (update.Outcome != YodleeLinkAttemptUpdateOutcome.Updated)
                 throw new YodleeLinkAttemptSupersededException(update.Attempt);
 
             return update.Attempt;
@@ -1791,7 +1786,7 @@ namespace Palladium.ViewModels
         {
             // A blank bank id has no scope, so it is rejected before hashing.
             if (string.IsNullOrWhiteSpace(bankId))
-                throw new ArgumentException("A bank provider is required.", nameof(bankId));
+                throw new System.ArgumentException("A bank provider is required.", nameof(bankId));
 
             // A NUL separates the install key from the trimmed bank id. For example, " 123 " and
             // "123" map to the same scope key.

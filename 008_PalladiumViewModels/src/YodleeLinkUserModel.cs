@@ -7,6 +7,7 @@ using DevExpress.Mvvm;
 using Palladium.Common.Enums;
 using Palladium.Entities;
 using Palladium.Entities.Yodlee;
+using Palladium.ViewModels.YodleeIntegrationService;
 
 namespace Palladium.ViewModels
 {
@@ -571,13 +572,13 @@ namespace Palladium.ViewModels
         internal YodleeProviderAccountPollResult(
             YodleeIntegrationService.AccountStatusModel accountStatus,
             YodleeProviderAccountStatusSnapshot latestState,
-            bool isPending)
+            bool pollTimedOut)
         {
             AccountStatus = accountStatus;
             // A poll result always has a latest snapshot; AccountStatus may be null.
             LatestState = latestState ??
                 throw new ArgumentNullException(nameof(latestState));
-            IsPending = isPending;
+            IsPending = pollTimedOut;
         }
 
         internal YodleeIntegrationService.AccountStatusModel AccountStatus { get; private set; }

@@ -21,6 +21,7 @@ using System.Windows.Forms;
 using Palladium.DataAccess.Repository.CRM;
 using Palladium.Common.Helpers;
 using System.Globalization;
+using Palladium.ViewModels.Summary;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

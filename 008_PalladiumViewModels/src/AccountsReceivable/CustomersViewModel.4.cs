@@ -10,6 +10,7 @@ using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Microsoft.VisualBasic.FileIO;
+using Palladium.ViewModels.Summary;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -911,7 +911,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // the empty or null value is passed through unchanged.
                 CategoryName = !string.IsNullOrEmpty(SelectedCustomerCategory) ? _categoryDB.GetCategoryDetailsByName("R", SelectedCustomerCategory).CatDescription : SelectedCustomerCategory;
                 if (EventOpenCategoryForm != null)
-                    EventOpenCategoryForm(this);
+                    EventOpenCategoryForm();
             }
             catch (Exception exc)
             {
@@ -930,7 +930,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // form opens, so the form starts from it.
                 ProfitCenter = ProfitCenterDesc;
                 if (EventOpenProfitCenterForm != null)
-                    EventOpenProfitCenterForm(this);
+                    EventOpenProfitCenterForm();
 
             }
             catch (Exception exc)

@@ -94,7 +94,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public event DlgtOpenInvItemContainers EventOpenInvItemContainers;
 
-        public delegate void DlgtGetIndexOfCell(object rowIndex, object command, FreehandQuotesViewModel ctrlViewModel);
+        public delegate void DlgtGetIndexOfCell();
         public event DlgtGetIndexOfCell EventGetIndexOfCell;
 
         public event DlgtOpenInventoryLocationPicker EventOpenInventoryLocationPicker;

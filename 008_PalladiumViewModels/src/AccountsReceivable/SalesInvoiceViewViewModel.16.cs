@@ -21,14 +21,10 @@ using Palladium.Entities;
 using Palladium.Model;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common;
-using CustomCommonSearch = Palladium.CustomControls.CommonSearch;
-using PalladiumGartavo = Palladium.ViewModels.AcumaticaAccounts;
 using AcumaticaWR = Palladium.ViewModels.AcumaticaWebReference;
 using Palladium.Common.Enums;
 using Palladium.ViewModels.Inventory;
 using AcumaticaCustomer = Palladium.ViewModels.AcumaticaCustomer;
-using PalladiumService = Palladium.ViewModels.PalladiumSoft;
-using PalladiumAcumatica = Palladium.ViewModels.Acumatica;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

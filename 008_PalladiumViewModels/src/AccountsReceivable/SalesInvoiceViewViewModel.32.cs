@@ -46,7 +46,7 @@ namespace Palladium.ViewModels.AccountsReceivable
     {
         #region Private Methods
         #region GridAfterEdit
-        private async Task GridAfterEdit(string fieldName, int row, bool isCancelAssign = false, bool isBypassDimensionInvoke = false, bool isIgnoreSOItemAvail = false, bool isBypassContractPricing = false, bool isIgnoreManualTax = false, bool isSerialLot = false, bool isLineDiscOveride = false, bool isBypassMarginAuth = false)
+        private async Task GridAfterEdit(string fieldName, int row, bool isCancelAssign = false, bool isSerialLot = false, bool isLineDiscOveride = false, bool isIgnoreManualTax = false, bool isBypassDimensionInvoke = false, bool isBypassMarginAuth = false, bool isBypassContractPricing = false, bool isIgnoreSOItemAvail = false, bool isSkipBOCheck = false)
         {
             bool isBuyoutItemAdded = false;
 
@@ -785,7 +785,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                     #endregion
 
-                    BackOrderRequest(row);
+                    if (!isSkipBOCheck)
+                        BackOrderRequest(row);
 
                     if (!isCancelAssign)
                     {

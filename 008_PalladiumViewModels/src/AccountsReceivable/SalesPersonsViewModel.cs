@@ -28,6 +28,7 @@ using Palladium.Report.CS.Reports;
 using Palladium.Report.CS.Datasets;
 using Palladium.DataAccess.Repository;
 using MessageBox = System.Windows.MessageBox;
+using Palladium.ViewModels.Summary;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

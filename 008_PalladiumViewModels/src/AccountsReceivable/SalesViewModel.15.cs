@@ -15,7 +15,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using static NorreLio.Palladium.Common.Settings.mEnums;
-using DataGrid = Palladium.CustomControls.DataGrid;
 using MessageBox = System.Windows.Forms.MessageBox;
 using Application = System.Windows.Forms.Application;
 using Palladium.Common.Helpers;

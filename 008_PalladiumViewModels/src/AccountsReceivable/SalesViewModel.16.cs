@@ -15,9 +15,7 @@ using Palladium.Model;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
-using Common = Palladium.Model.Common;
 using DataAccess = Palladium.DataAccess;
-using booleanVal = Palladium.Common.Shared.SystemVariables.booleanVal;
 using NorreLio.Palladium.Common.Settings;
 using System.ComponentModel;
 #endregion

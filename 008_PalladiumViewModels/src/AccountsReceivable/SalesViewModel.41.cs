@@ -26,7 +26,6 @@ using GalaSoft.MvvmLight.Messaging;
 using System.ComponentModel.DataAnnotations;
 using Processes = System.Diagnostics.Process;
 using GrapeCity.ActiveReports.Document;
-using EllipticCurve = Palladium.CustomControls.EllipticCurve;
 using GrapeCity.ActiveReports.Expressions.ExpressionObjectModel;
 using System.Linq.Expressions;
 using GrapeCity.ActiveReports.Extensibility;

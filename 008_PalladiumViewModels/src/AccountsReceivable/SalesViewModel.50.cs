@@ -33,7 +33,6 @@ using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.Inventory;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
-using Attachment = Palladium.ViewModels.HelperClasses.Attachment;
 using MailMessage = System.Net.Mail.MailMessage;
 #endregion
 

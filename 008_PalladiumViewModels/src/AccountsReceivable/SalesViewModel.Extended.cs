@@ -11,7 +11,6 @@ using Palladium.ViewModels;
 using System.Collections.ObjectModel;
 using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Messaging;
-using Palladium.Model.Models.AccountsReceivable;
 using Palladium.Reports;
 using GrapeCity.ActiveReports;
 

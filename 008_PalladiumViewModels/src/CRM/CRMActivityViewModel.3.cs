@@ -15,7 +15,6 @@ using System.Diagnostics;
 using Palladium.Common;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
-using Palladium.ViewModels.CRM.Widgets;
 using System.Windows.Controls;
 using Palladium.CustomControls;
 using SystemVariables = Palladium.Common.Shared.SystemVariables;

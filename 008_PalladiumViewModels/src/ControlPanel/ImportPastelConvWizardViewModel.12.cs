@@ -11,7 +11,6 @@ using System.Threading.Tasks;
 using Palladium.CustomControls;
 using System.Windows;
 using Palladium.ViewModels.HelperClasses;
-using Palladium.ViewModels.Administration;
 
 namespace Palladium.ViewModels.ControlPanel
 {

@@ -15,7 +15,6 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
 using GalaSoft.MvvmLight;
-using ViewModelBase = GalaSoft.MvvmLight.ViewModelBase;
 using DevExpress.Spreadsheet;
 using DevExpress.Data.Extensions;
 using System.Windows.Documents;

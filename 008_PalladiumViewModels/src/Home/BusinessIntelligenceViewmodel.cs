@@ -5,7 +5,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.Home.TabPages;
 using Palladium.Entities;
-using Palladium.ViewModels.Barista;
 using Palladium.ViewModels.HelperClasses;
 using System;
 using System.Collections.Generic;

@@ -590,14 +590,14 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtCommentFocus EventCommentFocus;
 
-        public delegate int DlgtOriginalItemsGetIndexOfCell(int intVisibleListIndex);
+        public delegate void DlgtOriginalItemsGetIndexOfCell();
 
         public event DlgtOriginalItemsGetIndexOfCell EventOriginalItemsGetIndexOfCell;
 
 
         public event DlgtOpenInventoryPickerForm EventOpenInventoryPickerForm;
 
-        public delegate int DlgtRepackItemsGetIndexOfCell(int intVisibleListIndex);
+        public delegate void DlgtRepackItemsGetIndexOfCell();
 
         public event DlgtRepackItemsGetIndexOfCell EventRepackItemsGetIndexOfCell;
 
@@ -610,7 +610,7 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtFocusedRepackItemGridCell EventFocusedRepackItemGridCell;
 
-        public delegate void DlgtSetForeColor(Brush brush, Color color);
+        public delegate void DlgtSetForeColor();
 
         public event DlgtSetForeColor EventSetForecolor;
 

@@ -25,7 +25,6 @@ using Palladium.Entities.PointOfSale;
 using System.Timers;
 using System.Net.NetworkInformation;
 using System.Windows.Forms;
-using Palladium.ViewModels.BasicSetup;
 using System.Data;
 using System.Data.SqlClient;
 using System.Web.Services.Protocols;

@@ -11,6 +11,7 @@ using Palladium.DataAccess.Repository;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
+using CashGuardAPI = Palladium.ViewModels.HelperClasses.CashGuardIntegration.CashGuardAPI;
 using System.Windows;
 using System.Drawing.Printing;
 

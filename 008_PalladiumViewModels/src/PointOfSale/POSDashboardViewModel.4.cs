@@ -459,7 +459,7 @@ namespace Palladium.ViewModels.PointOfSale
         public event DlgtOpenTransactionMode EventOpenPromotionalItemsForm;
 
         //Delegate for DlgtOpenPOSSalesQtyForm
-        public delegate void DlgtOpenPOSSalesQtyForm(MaterialPickerEntity materialPickerData);
+        public delegate bool DlgtOpenPOSSalesQtyForm();
         /// <summary>
         /// The entity is handed to the quantity dialog so that it opens for that item.
         /// </summary>
@@ -491,7 +491,7 @@ namespace Palladium.ViewModels.PointOfSale
         public event DlgtFocussedAutoSearchTextbox EventFocussedAutoSearchTextbox;
 
         //Delegate for DlgtLoadMenuScreen
-        public delegate void DlgtLoadMenuScreen(MenuScreenEntity menuScreenId);
+        public delegate void DlgtLoadMenuScreen();
         /// <summary>
         /// Receives the whole MenuScreenEntity, despite the parameter name.
         /// </summary>
@@ -544,7 +544,7 @@ namespace Palladium.ViewModels.PointOfSale
         public event DlgtOpenReceiptsNewForm EventReceiptsNewForm;
 
         // Open POSOpenDrawerForm
-        public delegate void DlgtOpenPOSOpenDrawerForm(bool printReceipt);
+        public delegate bool DlgtOpenPOSOpenDrawerForm();
         /// <summary>
         /// The flag tells the handler whether to print a receipt along with opening the drawer.
         /// </summary>
@@ -569,7 +569,7 @@ namespace Palladium.ViewModels.PointOfSale
         public event DlgtEventOpenBOMForm EventOpenPOSBOMForm;
 
         // Open OpenCashOnTenderItems
-        public delegate void DlgtOpenCashOnTenderItems(bool isClear, bool isPrint, bool isCashGuard);
+        public delegate bool DlgtOpenCashOnTenderItems();
         /// <summary>
         /// The three flags are independent, so any combination can be passed. isCashGuard marks the
         /// path used when IsCashGuardIntegration applies.
@@ -594,7 +594,7 @@ namespace Palladium.ViewModels.PointOfSale
         public event DlgtEventSetUserData EventSetUserData;
 
         //Delegate for DlgtChangeUser
-        public delegate void DlgtEventChangeUsersLockStation(bool isConfirm);
+        public delegate void DlgtEventChangeUsersLockStation();
         /// <summary>
         /// isConfirm carries the user's choice from the change-users/lock-station prompt to the
         /// handler.
@@ -608,7 +608,7 @@ namespace Palladium.ViewModels.PointOfSale
         public event DlgtEventOpenoptionalFields EventOpenoptionalFields;
 
         // Delegate for DlgtLoadShortcutMenuScreen
-        public delegate void DlgtLoadShortcutMenuScreen(MenuScreenEntity menuScreenId);
+        public delegate void DlgtLoadShortcutMenuScreen();
         public event DlgtLoadShortcutMenuScreen EventLoadShortcutMenuScreen;
 
         /// <summary>
@@ -616,10 +616,7 @@ namespace Palladium.ViewModels.PointOfSale
         /// </summary>
         public event DlgtOpenImageViewer EventOpenImageViewer;
 
-        public delegate void DlgtOpenChangeShipTo(string path);
-        /// <summary>
-        /// The string is passed as-is to the ship-to handler.
-        /// </summary>
+        public delegate void DlgtOpenChangeShipTo();
         public event DlgtOpenChangeShipTo EventOpenChangeShipTo;
 
         public event DlgtOpenCashguardSettings EventOpenCashguardSettings;

@@ -11,7 +11,6 @@ using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Reports;
-using Palladium.ViewModels.Sys;
 using NorreLio.Palladium.Common.Tax;
 using System;
 using System.Collections.Generic;

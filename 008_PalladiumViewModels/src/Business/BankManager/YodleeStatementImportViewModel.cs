@@ -1190,7 +1190,7 @@ namespace Palladium.ViewModels.Business.BankManager
                     "transaction-sync",
                     ex,
                     YodleeDiagnosticDataShape.TransactionRange,
-                    expectedCollectionType: YodleeDiagnosticDataShape.TransactionCollection);
+                    outputShape: YodleeDiagnosticDataShape.TransactionCollection);
                 ErrorDialog.ShowDialog(
                     ex,
                     Palladium.Common.Shared.ExceptionTitle.InvalidOperationExceptionTitle,

@@ -4,6 +4,7 @@ using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities.ControlPanel;
 using Palladium.CustomControls;
 using System.Windows;
+using Palladium.ViewModels.HelperClasses.CashGuardIntegration.CashGuardAPI;
 
 namespace Palladium.ViewModels.HelperClasses.CashGuardIntegration
 {

@@ -2354,7 +2354,7 @@ namespace Palladium.ViewModels.ViewModels.Home
             }
         }
 
-        public bool IsPOSOnline(bool isPOS)
+        public bool IsPOSOnline(bool isPOS = false)
         {
             try
             {

@@ -20,7 +20,6 @@ using Palladium.Reports;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.Inventory;
 using static Palladium.Common.Enums.EnumHelper;
-using MessageBox = Palladium.CustomControls.General.MessageBox;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -507,7 +507,7 @@ namespace Palladium.ViewModels.ControlPanel
             try
             {
                 //If Dialog Has A Different Requirement, Setup Handler
-                Type pFormToCall = CommonFunction.GetObberenWinForm("clWPFOptions");
+                Type pFormToCall = CommonFunction.GetPalladiumWinForm("clWPFOptions");
                 if (pFormToCall != null)
                 {
                     //Create an instance of the screen, find the function and call it                    

@@ -48,7 +48,7 @@ namespace Palladium.ViewModels.HelperClasses
         /// throws when an assembly has none or several, and that assembly is skipped. The result is
         /// null if no assembly has exactly one match.
         /// </summary>
-        public static Type GetObberenWinForm(string formName)
+        public static Type GetPalladiumWinForm(string formName)
         {
             Assembly[] currentAssemblies = AppDomain.CurrentDomain.GetAssemblies();
 

@@ -1,0 +1,125 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Windows;
+using System.Windows.Controls;
+using System.Windows.Media.Imaging;
+using Microsoft.Win32;
+using Palladium.Entities;
+
+namespace Palladium.CustomControls
+{
+    /// <summary>
+    /// Shows the images of a record (a logo, asset or profile pictures) one at a time with Previous/Next,
+    /// lets the user add and remove images and choose the default one. The form fills MultipleImageValue and
+    /// calls SetImages; after the user changes the images eventDisplayLogo is raised and the form reads
+    /// MultipleImageValue back.
+    /// </summary>
+    public class CustomImageViewer : UserControl
+    {
+        public delegate void DisplayLogo();
+        public event DisplayLogo eventDisplayLogo;
+
+        private readonly Image _image = new Image { Stretch = System.Windows.Media.Stretch.Uniform };
+        private readonly CheckBox _defaultImage = new CheckBox { Content = "Default image" };
+        private int _current;
+
+        public CustomImageViewer()
+        {
+            MultipleImageValue = new List<ImageDataEntity>();
+            var buttons = new StackPanel { Orientation = Orientation.Horizontal };
+            buttons.Children.Add(Button("<", (s, e) => Show(_current - 1)));
+            buttons.Children.Add(Button(">", (s, e) => Show(_current + 1)));
+            buttons.Children.Add(Button("Add", (s, e) => AddImage()));
+            buttons.Children.Add(Button("Remove", (s, e) => RemoveImage()));
+            _defaultImage.Click += (s, e) => SetDefault();
+            var panel = new DockPanel();
+            DockPanel.SetDock(buttons, Dock.Bottom);
+            DockPanel.SetDock(_defaultImage, Dock.Bottom);
+            panel.Children.Add(buttons);
+            panel.Children.Add(_defaultImage);
+            panel.Children.Add(_image);
+            Content = panel;
+        }
+
+        public List<ImageDataEntity> MultipleImageValue { get; set; }
+
+        public bool IsMultipleImageAllow { get; set; } = true;
+
+        public bool IsShowDefaultImageCBox
+        {
+            get => _defaultImage.Visibility == Visibility.Visible;
+            set => _defaultImage.Visibility = value ? Visibility.Visible : Visibility.Collapsed;
+        }
+
+        public void SetImages()
+        {
+            Show(0);
+        }
+
+        private static Button Button(string text, RoutedEventHandler click)
+        {
+            var button = new Button { Content = text, Margin = new Thickness(2), MinWidth = 28 };
+            button.Click += click;
+            return button;
+        }
+
+        private void Show(int index)
+        {
+            if (MultipleImageValue == null || MultipleImageValue.Count == 0)
+            {
+                _current = 0;
+                _image.Source = null;
+                _defaultImage.IsChecked = false;
+                return;
+            }
+            _current = Math.Max(0, Math.Min(index, MultipleImageValue.Count - 1));
+            var item = MultipleImageValue[_current];
+            _image.Source = ToImage(item.ImageByte);
+            _defaultImage.IsChecked = item.IsDefaultImage;
+        }
+
+        private static BitmapImage ToImage(object imageBytes)
+        {
+            if (!(imageBytes is byte[] bytes) || bytes.Length == 0) return null;
+            var image = new BitmapImage();
+            using (var stream = new MemoryStream(bytes))
+            {
+                image.BeginInit();
+                image.CacheOption = BitmapCacheOption.OnLoad;
+                image.StreamSource = stream;
+                image.EndInit();
+            }
+            return image;
+        }
+
+        private void AddImage()
+        {
+            var dialog = new OpenFileDialog { Filter = "Images|*.png;*.jpg;*.jpeg;*.bmp;*.gif" };
+            if (dialog.ShowDialog() != true) return;
+            if (!IsMultipleImageAllow) MultipleImageValue.Clear();
+            var item = new ImageDataEntity { IsDefaultImage = MultipleImageValue.Count == 0 };
+            object bytes = File.ReadAllBytes(dialog.FileName);
+            typeof(ImageDataEntity).GetProperty(nameof(ImageDataEntity.ImageByte)).SetValue(item, bytes);
+            MultipleImageValue.Add(item);
+            Show(MultipleImageValue.Count - 1);
+            eventDisplayLogo?.Invoke();
+        }
+
+        private void RemoveImage()
+        {
+            if (MultipleImageValue == null || MultipleImageValue.Count == 0) return;
+            MultipleImageValue.RemoveAt(_current);
+            Show(_current);
+            eventDisplayLogo?.Invoke();
+        }
+
+        private void SetDefault()
+        {
+            if (MultipleImageValue == null || MultipleImageValue.Count == 0) return;
+            for (int i = 0; i < MultipleImageValue.Count; i++)
+                MultipleImageValue[i].IsDefaultImage = i == _current && _defaultImage.IsChecked == true;
+            eventDisplayLogo?.Invoke();
+        }
+    }
+}
