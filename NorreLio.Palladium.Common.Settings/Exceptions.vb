@@ -11,6 +11,12 @@ Public MustInherit Class PalladiumUserException
         Me.Resolve = resolve
     End Sub
 
+    Protected Sub New(ByVal message As String, ByVal innerException As Exception, ByVal title As String, ByVal resolve As String)
+        MyBase.New(message, innerException)
+        ErrorTitle = title
+        Me.Resolve = resolve
+    End Sub
+
     Public ReadOnly Property ErrorTitle As String
     Public ReadOnly Property Resolve As String
 
@@ -98,12 +104,18 @@ Public Class MailMailServerException
     Public Sub New(ByVal message As String)
         MyBase.New(message, "Mail Server Error", "Check the mail server settings in the company options.")
     End Sub
+    Public Sub New(ByVal message As String, ByVal innerException As Exception)
+        MyBase.New(message, innerException, "Mail Server Error", "Check the mail server settings in the company options.")
+    End Sub
 End Class
 
 Public Class MailOutlookException
     Inherits PalladiumUserException
     Public Sub New(ByVal message As String)
         MyBase.New(message, "Outlook Error", "Check that Microsoft Outlook is installed and set up.")
+    End Sub
+    Public Sub New(ByVal message As String, ByVal innerException As Exception)
+        MyBase.New(message, innerException, "Outlook Error", "Check that Microsoft Outlook is installed and set up.")
     End Sub
 End Class
 
