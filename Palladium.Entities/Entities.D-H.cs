@@ -995,8 +995,8 @@ namespace Palladium.Entities
         public int Year { get => _year; set => Set(ref _year, value); }
         private int _month;
         public int Month { get => _month; set => Set(ref _month, value); }
-        private string _totalSales;
-        public string TotalSales { get => _totalSales; set => Set(ref _totalSales, value); }
+        private decimal _totalSales;
+        public decimal TotalSales { get => _totalSales; set => Set(ref _totalSales, value); }
     }
 
     public partial class DisposalReasonsEntity : BaseEntity

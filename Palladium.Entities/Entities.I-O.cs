@@ -184,8 +184,8 @@ namespace Palladium.Entities
         public bool InActive { get => _inActive; set => Set(ref _inActive, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
-        private decimal _invAlertOnMinMarginPerc;
-        public decimal InvAlertOnMinMarginPerc { get => _invAlertOnMinMarginPerc; set => Set(ref _invAlertOnMinMarginPerc, value); }
+        private NorreLio.Palladium.Common.Settings.mEnums.PL_InvAlertOnMinMarginPerc _invAlertOnMinMarginPerc;
+        public NorreLio.Palladium.Common.Settings.mEnums.PL_InvAlertOnMinMarginPerc InvAlertOnMinMarginPerc { get => _invAlertOnMinMarginPerc; set => Set(ref _invAlertOnMinMarginPerc, value); }
         private string _displayMinMarginPerc;
         public string DisplayMinMarginPerc { get => _displayMinMarginPerc; set => Set(ref _displayMinMarginPerc, value); }
     }

@@ -2108,8 +2108,8 @@ namespace Palladium.Entities
         public decimal Rate { get => _rate; set => Set(ref _rate, value); }
         private bool _isIncluded;
         public bool IsIncluded { get => _isIncluded; set => Set(ref _isIncluded, value); }
-        private string _status;
-        public string Status { get => _status; set => Set(ref _status, value); }
+        private int _status;
+        public int Status { get => _status; set => Set(ref _status, value); }
         private bool _isRefundable;
         public bool IsRefundable { get => _isRefundable; set => Set(ref _isRefundable, value); }
         private string _taxCode;

@@ -79,8 +79,8 @@ namespace Palladium.Entities.LogIn
         public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private string _policyName;
         public string PolicyName { get => _policyName; set => Set(ref _policyName, value); }
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
         private string _modifiedBy;
         public string ModifiedBy { get => _modifiedBy; set => Set(ref _modifiedBy, value); }
     }

@@ -75,8 +75,8 @@ namespace Palladium.Entities.Yodlee
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private bool _isChecked;
         public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
-        private DateTime _transactionDate;
-        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
+        private DateTime? _transactionDate;
+        public DateTime? TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private string _statementDescription;
         public string StatementDescription { get => _statementDescription; set => Set(ref _statementDescription, value); }
         private DateTime _retrivedDate;
@@ -99,44 +99,30 @@ namespace Palladium.Entities.Yodlee
     {
     }
 
-    public partial class YodleeDatasetAdditionalStatuses : BaseEntity
+    public enum YodleeDatasetAdditionalStatuses
     {
-        private string _uNKNOWN;
-        public string UNKNOWN { get => _uNKNOWN; set => Set(ref _uNKNOWN, value); }
-        private string _nONE;
-        public string NONE { get => _nONE; set => Set(ref _nONE, value); }
-        private string _aCCOUNT_SUMMARY_NOT_AVAILABLE;
-        public string ACCOUNT_SUMMARY_NOT_AVAILABLE { get => _aCCOUNT_SUMMARY_NOT_AVAILABLE; set => Set(ref _aCCOUNT_SUMMARY_NOT_AVAILABLE, value); }
+        UNKNOWN,
+        NONE,
+        ACCOUNT_SUMMARY_NOT_AVAILABLE
     }
 
-    public partial class YodleeDatasetUpdateEligibility : BaseEntity
+    public enum YodleeDatasetUpdateEligibility
     {
-        private string _aLLOW_UPDATE_WITH_CREDENTIALS;
-        public string ALLOW_UPDATE_WITH_CREDENTIALS { get => _aLLOW_UPDATE_WITH_CREDENTIALS; set => Set(ref _aLLOW_UPDATE_WITH_CREDENTIALS, value); }
-        private string _aLLOW_UPDATE;
-        public string ALLOW_UPDATE { get => _aLLOW_UPDATE; set => Set(ref _aLLOW_UPDATE, value); }
-        private string _dISALLOW_UPDATE;
-        public string DISALLOW_UPDATE { get => _dISALLOW_UPDATE; set => Set(ref _dISALLOW_UPDATE, value); }
+        ALLOW_UPDATE_WITH_CREDENTIALS,
+        ALLOW_UPDATE,
+        DISALLOW_UPDATE
     }
 
-    public partial class YodleeProviderAccountStatuses : BaseEntity
+    public enum YodleeProviderAccountStatuses
     {
-        private string _uSER_INPUT_REQUIRED;
-        public string USER_INPUT_REQUIRED { get => _uSER_INPUT_REQUIRED; set => Set(ref _uSER_INPUT_REQUIRED, value); }
-        private string _fAILED;
-        public string FAILED { get => _fAILED; set => Set(ref _fAILED, value); }
-        private string _lOGIN_SUCCESSFUL_WITH_ALL_DATA;
-        public string LOGIN_SUCCESSFUL_WITH_ALL_DATA { get => _lOGIN_SUCCESSFUL_WITH_ALL_DATA; set => Set(ref _lOGIN_SUCCESSFUL_WITH_ALL_DATA, value); }
-        private string _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE;
-        public string LOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE { get => _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE; set => Set(ref _lOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE, value); }
-        private string _lOGIN_MFA;
-        public string LOGIN_MFA { get => _lOGIN_MFA; set => Set(ref _lOGIN_MFA, value); }
-        private string _iN_PROGRESS;
-        public string IN_PROGRESS { get => _iN_PROGRESS; set => Set(ref _iN_PROGRESS, value); }
-        private string _lOGIN_FAILED_CREDENTIALS_INCORRECT;
-        public string LOGIN_FAILED_CREDENTIALS_INCORRECT { get => _lOGIN_FAILED_CREDENTIALS_INCORRECT; set => Set(ref _lOGIN_FAILED_CREDENTIALS_INCORRECT, value); }
-        private string _pROCESSING;
-        public string PROCESSING { get => _pROCESSING; set => Set(ref _pROCESSING, value); }
+        USER_INPUT_REQUIRED,
+        FAILED,
+        LOGIN_SUCCESSFUL_WITH_ALL_DATA,
+        LOGIN_SUCCESSFUL_WITH_FEW_DATA_UNAVAILABLE,
+        LOGIN_MFA,
+        IN_PROGRESS,
+        LOGIN_FAILED_CREDENTIALS_INCORRECT,
+        PROCESSING
     }
 
     public partial class YodleeStatementTransaction : BaseEntity
@@ -145,12 +131,12 @@ namespace Palladium.Entities.Yodlee
         public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _status;
         public string Status { get => _status; set => Set(ref _status, value); }
-        private DateTime _transactionDate;
-        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
+        private DateTime? _transactionDate;
+        public DateTime? TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private decimal _amount;
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
-        private byte _transactionType;
-        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
+        private string _transactionType;
+        public string TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
     }

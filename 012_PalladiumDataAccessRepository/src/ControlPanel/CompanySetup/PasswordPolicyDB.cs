@@ -1,6 +1,7 @@
 using Palladium.BusinessService.ControlPanel;
 using Palladium.Common.Services;
 using Palladium.Entities;
+using Palladium.Entities.LogIn;
 using System;
 using System.Collections.Generic;
 using System.Threading.Tasks;
