@@ -218,5 +218,106 @@ namespace Palladium.Tests.Schema
             Assert.Equal(-50m, later["4000"]);
             Assert.Equal(2, _dal.ucRptTrialBalLoadQuery_1(true, false, false, Guid.Empty).Rows.Count);
         }
+
+        [Fact]
+        public void AREnquiryAgesOpenDocumentsAndThosePaidSinceTheDate()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblCustTrans (lngCustTrID, strCustName, strInvDocID, strOrdDocID, intTransType, dteJournalDate, dteDueDate, bitSettled) VALUES " +
+                    "(1, 'C1', 'INV-1', NULL, 1, '2026-01-10', '2026-02-10', 0), (2, 'C1', 'INV-2', NULL, 1, '2026-01-05', '2026-02-05', 1), " +
+                    "(3, 'C1', 'INV-3', NULL, 1, '2026-01-07', '2026-02-07', 1), (4, 'C1', NULL, 'SO-9', 3, '2026-03-01', '2026-03-01', 0), (5, 'C2', 'INV-5', NULL, 1, '2026-01-10', '2026-02-10', 0);" +
+                    "INSERT INTO tblInvoiceDoc (strInvDocID, strSalesName, intDept) VALUES ('INV-1', 'Anna', 2);" +
+                    "INSERT INTO tblCustTransDT (lngCustTrID, intTransType, decAmount, dteJournalDate) VALUES (1, 1, 100, '2026-01-10'), (2, 1, 40, '2026-01-05'), (2, 2, -40, '2026-01-20'), " +
+                    "(3, 1, 60, '2026-01-07'), (3, 2, -60, '2026-03-20'), (4, 2, -25, '2026-03-01'), (5, 1, 70, '2026-01-10')", cn).ExecuteNonQuery();
+            }
+
+            var rows = _dal.GetAREnquiriesAgeAnalysis("C1", 3, new DateTime(2026, 12, 31), new DateTime(2026, 3, 1)).AsEnumerable().ToList();
+            Assert.Equal(new[] { "INV-1", "INV-3", "INV-3", "SO-9" }, rows.Select(r => r.Field<string>("invoice")).OrderBy(x => x));
+            Assert.Equal("Anna", rows.Single(r => r.Field<string>("invoice") == "INV-1").Field<string>("strSalesName"));
+            Assert.Equal(75m, rows.Sum(r => Convert.ToDecimal(r["decAmount"])));
+        }
+
+        [Fact]
+        public void DocumentTransactionsFilterByEntryOrDocumentDate()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('C1', 'Cafe');" +
+                    "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName, dteSystemDate, dteJournalDate, decTotal, bitHistoryTrans) VALUES ('INV-1', 'C1', '2026-04-02', '2026-03-30', 115, 0);" +
+                    "INSERT INTO tblVendPay (strSource, strVendName, dteSystemDate, dteJournalDate, decAmount, bitReversed, bitReversal) VALUES ('PAY-1', 'V1', '2026-04-03', '2026-04-03', 50, 0, 1)", cn).ExecuteNonQuery();
+            }
+
+            var byEntry = _dal.ucRptDocTransLoadQuery_1(true, new DateTime(2026, 4, 1), new DateTime(2026, 4, 30));
+            Assert.Equal(4, byEntry.Tables.Count);
+            Assert.Equal("C1 - Cafe", byEntry.Tables[0].Rows[0][6]);
+            Assert.Equal(0, byEntry.Tables[3].Rows.Count);
+            Assert.Equal(0, _dal.ucRptDocTransLoadQuery_1(false, new DateTime(2026, 4, 1), new DateTime(2026, 4, 30)).Tables[0].Rows.Count);
+        }
+
+        [Fact]
+        public void CustomerIsFoundByPartOfADocumentNumber()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblCustomers (strCustName, strCustDesc, strCity) VALUES ('C1', 'Cafe', 'Oslo'), ('C2', 'Bar', 'Bergen');" +
+                    "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName) VALUES ('INV-0042', 'C1'); INSERT INTO tblOrderDoc (strOrdDocID, strCustName) VALUES ('SO-0042', 'C2'), ('SO-0007', 'C1')", cn).ExecuteNonQuery();
+            }
+
+            var found = _dal.CustomerFromDocumentNo_Search("0042");
+            Assert.Equal(new[] { "INV-0042", "SO-0042" }, found.Select(c => c.strDocumentNo));
+            Assert.Equal("Bergen", found[1].strCity);
+        }
+
+        [Fact]
+        public void DepartmentListRunsAsABareProcedureName()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblDepartments (intDept, strDesc, bitInactive) VALUES (2, 'Sales', 0), (1, 'Admin', 1)", cn).ExecuteNonQuery();
+            }
+
+            var depts = _dal.ucRptListDeptOnLoadedBusinessLogic_1();
+            Assert.Equal(new[] { "Admin", "Sales" }, depts.AsEnumerable().Select(r => r.Field<string>(1)));
+        }
+
+        [Fact]
+        public void CentersBelowALocationLeaveOutInactiveOnes()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblCenters (strLvl1, strLvl2, strLvl3, bitInactive) VALUES ('North', 'Shop', 'Till', 0), ('North', 'Shop', 'Bar', 1), ('North', 'Depot', NULL, 0), ('South', 'Shop', NULL, 1)", cn).ExecuteNonQuery();
+            }
+
+            Func<string, string[], bool, string[]> below = (loc, parts, inactive) => _dal.ucRptCenterBusinessLogicOnLoaded_1(true, inactive, parts.Length, loc,
+                parts.ElementAtOrDefault(0) ?? "", parts.ElementAtOrDefault(1) ?? "", "", "").AsEnumerable().Select(r => r.Field<string>(0)).ToArray();
+            Assert.Equal(new[] { "North" }, below("", new[] { "" }, false));
+            Assert.Equal(new[] { "Depot" }, below("North", new[] { "North" }, false));
+            Assert.Equal(new[] { "Bar", "Till" }, below("North\\Shop", new[] { "North", "Shop" }, true));
+        }
+
+        [Fact]
+        public void GrossProfitStatementTakesIncomeAccountsAndTheirMovements()
+        {
+            _dal.Account_Save(new Account { intGLNumber = "1000", strDesc = "Bank", intAccType = 1 });
+            _dal.Account_Save(new Account { intGLNumber = "4000", strDesc = "Sales", intAccType = 4 });
+            _dal.Account_Save(new Account { intGLNumber = "5000", strDesc = "Purchases", intAccType = 5 });
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                new SqlCommand("INSERT INTO tblJournal (lngJourID, dteJournalDate) VALUES (1, '2026-03-01');" +
+                    "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (1, '4000', -100), (1, '5000', 60), (1, '1000', 40)", cn).ExecuteNonQuery();
+            }
+
+            Assert.Equal(new[] { "4000", "5000" }, _dal.ucRptIncomeGPLoadQuery_1(true, false, false, Guid.Empty).AsEnumerable().Select(r => r.Field<string>(0)));
+            var moved = _dal.ucRptIncomeGPLoadQuery_2(true, false, false, Guid.Empty, new DateTime(2026, 3, 1), new DateTime(2026, 3, 31)).AsEnumerable()
+                .ToDictionary(r => r.Field<string>(0), r => Convert.ToDecimal(r[1]));
+            Assert.Equal(-100m, moved["4000"]);
+        }
     }
 }

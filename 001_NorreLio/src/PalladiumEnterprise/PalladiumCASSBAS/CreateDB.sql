@@ -1284,7 +1284,8 @@ CREATE TABLE [dbo].[tblCustomers] (
     [strValueBased] nvarchar(100) NULL,
     [strWebsite] nvarchar(100) NULL,
     [strWebstoreEmail] nvarchar(255) NULL,
-    CONSTRAINT [PK_tblCustomers] PRIMARY KEY ([strCustName])
+    CONSTRAINT [PK_tblCustomers] PRIMARY KEY ([strCustName]),
+    [bitExclCommission] bit NULL DEFAULT 0
 )
 GO
 
@@ -1597,7 +1598,9 @@ CREATE TABLE [dbo].[tblInv] (
     [decAmount] decimal(19,4) NULL DEFAULT 0,
     [strWIPDocID] nvarchar(100) NULL,
     [bitInvExtDescOnBRQ] bit NULL DEFAULT 0,
-    CONSTRAINT [PK_tblInv] PRIMARY KEY ([strPartNumber])
+    CONSTRAINT [PK_tblInv] PRIMARY KEY ([strPartNumber]),
+    [bitInclInvForecast] bit NULL DEFAULT 0,
+    [bitExclCommission] bit NULL DEFAULT 0
 )
 GO
 
@@ -3395,7 +3398,23 @@ CREATE TABLE [dbo].[tblCustomerExWT] (
 GO
 
 CREATE TABLE [dbo].[tblCustomerF] (
-    [strCustName] nvarchar(255) NULL
+    [strCustName] nvarchar(255) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [imgFile] varbinary(max) NULL,
+    [dteModified] datetime NULL,
+    [intType] int NULL,
+    [lngSize] bigint NULL,
+    [strUserName] nvarchar(100) NULL,
+    [bitEnc] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblOfflineCustomerDT] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strCustomerData] nvarchar(max) NULL,
+    [intSyncStatus] int NULL DEFAULT 0,
+    [strErrorMessage] nvarchar(max) NULL,
+    [dteCreated] datetime NULL
 )
 GO
 
@@ -3497,7 +3516,10 @@ CREATE TABLE [dbo].[tblCustPay] (
 GO
 
 CREATE TABLE [dbo].[tblCustRpt] (
-    [intModule] int NULL
+    [intModule] int NULL,
+    [strName] nvarchar(255) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strPath] nvarchar(500) NULL
 )
 GO
 
@@ -3573,7 +3595,26 @@ GO
 
 CREATE TABLE [dbo].[tblDeliveryDrivers] (
     [strDelDriverCode] nvarchar(100) NULL,
-    [strDelDriverDesc] nvarchar(255) NULL
+    [strDelDriverDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strField1] nvarchar(255) NULL,
+    [strField2] nvarchar(255) NULL,
+    [strField3] nvarchar(255) NULL,
+    [strField4] nvarchar(255) NULL,
+    [strField5] nvarchar(255) NULL,
+    [strField6] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryDriversF] (
+    [strDelDriverCode] nvarchar(100) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(50) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(100) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 
@@ -3605,20 +3646,90 @@ CREATE TABLE [dbo].[tblDeliveryMethods] (
     [bitSalesInvoice] bit NULL DEFAULT 0,
     [bitSalesOrder] bit NULL DEFAULT 0,
     [strCourierServiceType] nvarchar(100) NULL,
-    [strCourierOpt] nvarchar(100) NULL
+    [strCourierOpt] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strCourierPrefix] nvarchar(100) NULL,
+    [strCourierSenderAccNo] nvarchar(100) NULL,
+    [strCourierSenderCompany] nvarchar(255) NULL,
+    [strCourierSenderContactPerson] nvarchar(255) NULL,
+    [strCourierSenderAdd1] nvarchar(255) NULL,
+    [strCourierSenderAdd4] nvarchar(255) NULL,
+    [strCourierSenderAdd5] nvarchar(255) NULL,
+    [strCourierSenderWorkTel] nvarchar(100) NULL,
+    [strCourierSenderWebsite] nvarchar(255) NULL,
+    [strCourierStoreCode] nvarchar(100) NULL,
+    [bitInvoiceAsWaybill] bit NULL DEFAULT 0,
+    [bitShipmentFromInvoice] bit NULL DEFAULT 0,
+    [strAddInfo] nvarchar(255) NULL,
+    [bitMethod] bit NULL DEFAULT 0,
+    [strField1] nvarchar(255) NULL,
+    [strField2] nvarchar(255) NULL,
+    [strField3] nvarchar(255) NULL,
+    [strField4] nvarchar(255) NULL,
+    [strField5] nvarchar(255) NULL,
+    [strField6] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryMethodsF] (
+    [strDelMethodCode] nvarchar(100) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(50) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(100) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblDeliveryRoutes] (
     [strDelRouteCode] nvarchar(100) NULL,
     [bitInactive] bit NULL DEFAULT 0,
-    [strDelRouteDesc] nvarchar(255) NULL
+    [strDelRouteDesc] nvarchar(255) NULL,
+    [strField1] nvarchar(255) NULL,
+    [strField2] nvarchar(255) NULL,
+    [strField3] nvarchar(255) NULL,
+    [strField4] nvarchar(255) NULL,
+    [strField5] nvarchar(255) NULL,
+    [strField6] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryRoutesF] (
+    [strDelRouteCode] nvarchar(100) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(50) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(100) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblDeliveryVehicles] (
     [strDelVehicleCode] nvarchar(100) NULL,
-    [strDelVehicleDesc] nvarchar(255) NULL
+    [strDelVehicleDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strField1] nvarchar(255) NULL,
+    [strField2] nvarchar(255) NULL,
+    [strField3] nvarchar(255) NULL,
+    [strField4] nvarchar(255) NULL,
+    [strField5] nvarchar(255) NULL,
+    [strField6] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblDeliveryVehiclesF] (
+    [strDelVehicleCode] nvarchar(100) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(50) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(100) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 
@@ -3897,7 +4008,11 @@ GO
 
 CREATE TABLE [dbo].[tblFormsLabelDocs] (
     [bitGlobal] bit NULL DEFAULT 0,
-    [strMachine] nvarchar(100) NULL
+    [strMachine] nvarchar(100) NULL,
+    [strName] nvarchar(255) NULL,
+    [strForm] nvarchar(255) NULL,
+    [strPrinter] nvarchar(255) NULL,
+    [bitDocDefault] bit NULL DEFAULT 0
 )
 GO
 
@@ -7050,7 +7165,10 @@ CREATE TABLE [dbo].[tblPOApprovers] (
 GO
 
 CREATE TABLE [dbo].[tblPOSDisp] (
-    [strMachine] nvarchar(100) NULL
+    [strMachine] nvarchar(100) NULL,
+    [strWaitText1] nvarchar(255) NULL,
+    [strWaitText2] nvarchar(255) NULL,
+    [strCOMPort] nvarchar(50) NULL
 )
 GO
 
@@ -7058,7 +7176,8 @@ CREATE TABLE [dbo].[tblPOSDr] (
     [uidCenterID] uniqueidentifier NULL,
     [strDrawerName] nvarchar(255) NULL,
     [intDept] int NULL,
-    [intAccReceipt] int NULL
+    [intAccReceipt] int NULL,
+    [strPEDId] nvarchar(100) NULL
 )
 GO
 
@@ -7793,7 +7912,22 @@ CREATE TABLE [dbo].[tblTenderTypes] (
     [intPortNum] int NULL,
     [bitFEFTPrintMerchantCopy] bit NULL DEFAULT 0,
     [strPEDId] nvarchar(100) NULL,
-    [bitEFTIntegration] bit NULL DEFAULT 0
+    [bitEFTIntegration] bit NULL DEFAULT 0,
+    [bitLayBy] bit NULL DEFAULT 0,
+    [bitFEFTIntegration] bit NULL DEFAULT 0,
+    [bitMGAIntegration] bit NULL DEFAULT 0,
+    [strMerchantId] nvarchar(255) NULL,
+    [strServerUrl] nvarchar(255) NULL,
+    [strTradeRootServer] nvarchar(255) NULL,
+    [strMGAServerUrl] nvarchar(255) NULL,
+    [strMGAUsername] nvarchar(255) NULL,
+    [strMGAPassword] nvarchar(255) NULL,
+    [strFEFTMerchantId] nvarchar(255) NULL,
+    [intEFTPort] int NULL,
+    [intTimeoutPeriod] int NULL,
+    [bitPrintMerchantCopy] bit NULL DEFAULT 0,
+    [bitOpenCashDrawer] bit NULL DEFAULT 0,
+    [bitFEFTMobileNumberRequired] bit NULL DEFAULT 0
 )
 GO
 
@@ -7821,7 +7955,11 @@ CREATE TABLE [dbo].[tblToDo] (
     [strTitle] nvarchar(100) NULL,
     [dteDateDue] datetime NULL,
     [strAssUser] nvarchar(100) NULL,
-    [intStatus] int NULL
+    [intStatus] int NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strEntUser] nvarchar(100) NULL,
+    [intModule] int NULL,
+    [strBody] nvarchar(max) NULL
 )
 GO
 
@@ -8078,7 +8216,8 @@ CREATE TABLE [dbo].[tblVendPay] (
     [decWHPerc] decimal(19,4) NULL DEFAULT 0,
     [decWHAmt] decimal(19,4) NULL DEFAULT 0,
     [decWHAmtF] decimal(19,4) NULL DEFAULT 0,
-    [bitReversed] bit NULL DEFAULT 0
+    [bitReversed] bit NULL DEFAULT 0,
+    [bitReversal] bit NULL DEFAULT 0
 )
 GO
 
@@ -17770,3 +17909,203 @@ BEGIN
 END
 GO
 
+
+-- ===================== AR enquiry age analysis (010 DAL GetAREnquiriesAgeAnalysis, 001 frmBrowserAR) =====================
+-- The customer's transaction lines to age: lines of documents still open, and of documents
+-- settled by a line on or after @SQIncludePaidIn, up to the current year end. Deposits
+-- (@SQTransType) show their order number, journals their journal number, the rest the invoice.
+CREATE PROCEDURE [dbo].[GetAREnquiriesAgeAnalysis]
+    @SQCustName nvarchar(255),
+    @SQTransType int,
+    @SQYearEnds datetime,
+    @SQIncludePaidIn datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CASE WHEN T1.[intTransType] = @SQTransType THEN ISNULL(T1.[strOrdDocID], '')
+                WHEN T1.[intTransType] = 0 THEN ISNULL(T1.[strJEDocID], '')
+                ELSE ISNULL(T1.[strInvDocID], '') END AS [invoice],
+           ISNULL(T1.[strInvDepNumber], '') AS [strInvDepNumber],
+           ISNULL((SELECT TOP 1 D.[strSalesName] FROM [dbo].[tblInvoiceDoc] D WHERE D.[strInvDocID] = T1.[strInvDocID]), '') AS [strSalesName],
+           (SELECT TOP 1 D.[intDept] FROM [dbo].[tblInvoiceDoc] D WHERE D.[strInvDocID] = T1.[strInvDocID]) AS [intDept],
+           T2.[dteJournalDate] AS [DTTransDate], T1.[intTransType] AS [TransType], T2.[intTransType],
+           ISNULL(T2.[decAmount], 0) AS [decAmount], ISNULL(T2.[decAmountF], 0) AS [decAmountF], ISNULL(T1.[dteDueDate], T1.[dteJournalDate]) AS [dteDueDate]
+    FROM [dbo].[tblCustTrans] T1
+    INNER JOIN [dbo].[tblCustTransDT] T2 ON T2.[lngCustTrID] = T1.[lngCustTrID]
+    WHERE T1.[strCustName] = @SQCustName AND ISNULL(T2.[bitReversed], 0) = 0
+      AND T1.[dteJournalDate] <= @SQYearEnds
+      AND (ISNULL(T1.[bitSettled], 0) = 0
+           OR EXISTS (SELECT 1 FROM [dbo].[tblCustTransDT] P WHERE P.[lngCustTrID] = T1.[lngCustTrID] AND ISNULL(P.[bitReversed], 0) = 0 AND P.[dteJournalDate] >= @SQIncludePaidIn))
+    ORDER BY ISNULL(T1.[dteDueDate], T1.[dteJournalDate]), T2.[dteJournalDate];
+END
+GO
+
+-- ===================== Gross profit income statement (010 DAL, 001 ucRptIncomeGP) =====================
+-- The revenue and expense accounts (types 4 and 5) with their opening balance and class.
+CREATE PROCEDURE [dbo].[SPRptIncomeGPLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccountsHist] WHERE [intAccType] IN (4, 5) AND [uidYearID] = @SQuidYearID ORDER BY [intAccType], [intAccClass], [intGLNumber];
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccountsLY] WHERE [intAccType] IN (4, 5) ORDER BY [intAccType], [intAccClass], [intGLNumber];
+    ELSE
+        SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+        FROM [dbo].[tblAccounts] WHERE [intAccType] IN (4, 5) ORDER BY [intAccType], [intAccClass], [intGLNumber];
+END
+GO
+
+-- What was posted to each account between the two dates.
+CREATE PROCEDURE [dbo].[SPRptIncomeGPLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_2] @optCurrentYear_IsChecked, @optPreviousYear_IsChecked, @optHistoryYear_IsChecked, @SQStart, @SQFinish, @SQuidYearID;
+END
+GO
+
+-- ===================== Customer by document number (010 DAL CustomerFromDocumentNo_Search, 001 winDocumentNoWiseCustomerSearch) =====================
+-- The customers whose invoices, orders or quotes have a number containing the text, one row per document.
+CREATE PROCEDURE [dbo].[prCustomerFromDocumentNo_Search]
+    @strDocNumber nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT C.[strCustName], D.[strDocumentNo], C.[strCustDesc], C.[strCity], C.[strPhone],
+           C.[strField1], C.[strField2], C.[strField3], C.[strField4], C.[strField5], C.[strField6]
+    FROM (SELECT [strCustName], [strInvDocID] AS [strDocumentNo] FROM [dbo].[tblInvoiceDoc] WHERE [strInvDocID] LIKE '%' + @strDocNumber + '%'
+          UNION SELECT [strCustName], [strOrdDocID] FROM [dbo].[tblOrderDoc] WHERE [strOrdDocID] LIKE '%' + @strDocNumber + '%'
+          UNION SELECT [strCustName], [strOrdDocID] FROM [dbo].[tblOrderDocQ] WHERE [strOrdDocID] LIKE '%' + @strDocNumber + '%') D
+    INNER JOIN [dbo].[tblCustomers] C ON C.[strCustName] = D.[strCustName]
+    ORDER BY D.[strDocumentNo];
+END
+GO
+
+-- ===================== Document transactions (010 DAL ucRptDocTransLoadQuery_1, 001 ucRptDocTrans) =====================
+-- Four result sets in the order the report reads them: invoices, receipts, purchases, payments,
+-- each as source, document, entry date, document date, user, journal, customer / vendor, total;
+-- between the dates by entry date when @optEntDate_IsChecked, else by document date.
+CREATE PROCEDURE [dbo].[SPRptDocTransLoadQuery_1]
+    @optEntDate_IsChecked bit = 0,
+    @SQStart datetime,
+    @SQEnd datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT 'Invoices', [strInvDocID], [dteSystemDate], [dteJournalDate], [strUserName], ISNULL([lngJourID], 0),
+        [strCustName] + ' - ' + (SELECT [strCustDesc] FROM [dbo].[tblCustomers] WHERE [strCustName] = [tblInvoiceDoc].[strCustName]), [decTotal]
+    FROM [dbo].[tblInvoiceDoc]
+    WHERE [bitHistoryTrans] = 0 AND (CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END;
+    SELECT 'Receipts', [strSource], [dteSystemDate], [dteJournalDate], [strUserName], ISNULL([lngJourID], 0),
+        [strCustName] + ' - ' + (SELECT [strCustDesc] FROM [dbo].[tblCustomers] WHERE [strCustName] = [tblCustPay].[strCustName]), [decAmount]
+    FROM [dbo].[tblCustPay]
+    WHERE [bitReversed] = 0 AND [bitReversal] = 0 AND (CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END;
+    SELECT 'Purchases', [strInvPDocID], [dteSystemDate], [dteJournalDate], [strUserName], ISNULL([lngJourID], 0),
+        [strVendName] + ' - ' + (SELECT [strVendDesc] FROM [dbo].[tblVendors] WHERE [strVendName] = [tblInvoiceDocP].[strVendName]), [decTotal]
+    FROM [dbo].[tblInvoiceDocP]
+    WHERE [bitHistoryTrans] = 0 AND (CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END;
+    SELECT 'Payments', [strSource], [dteSystemDate], [dteJournalDate], [strUserName], ISNULL([lngJourID], 0),
+        [strVendName] + ' - ' + (SELECT [strVendDesc] FROM [dbo].[tblVendors] WHERE [strVendName] = [tblVendPay].[strVendName]), [decAmount]
+    FROM [dbo].[tblVendPay]
+    WHERE [bitReversed] = 0 AND [bitReversal] = 0 AND (CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END) BETWEEN @SQStart AND @SQEnd
+    ORDER BY CASE WHEN @optEntDate_IsChecked = 1 THEN [dteSystemDate] ELSE [dteJournalDate] END;
+END
+GO
+
+-- ===================== Department reports start-up (010 DAL ucRptListDeptOnLoadedBusinessLogic_1, 001 ucRptListTrialBalDept / ucRptListIncomeDept / ucRptListBudgetIncomeDept) =====================
+-- The departments (number, description) the reports can pick, inactive ones too for past figures.
+CREATE PROCEDURE [dbo].[SPRptListDeptOnLoadedBusinessLogic_1]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intDept], ISNULL([strDesc], '') AS [strDesc] FROM [dbo].[tblDepartments] ORDER BY [intDept];
+END
+GO
+
+-- ===================== Center reports: centers under a location (010 DAL ucRptCenterBusinessLogicOnLoaded_1, 001 ucRptCenterAllocSetup / ucRptCenterIncomeMultiSet) =====================
+-- The names one level below @txtLoc_Text (the path split on "\" into @strSplit_0..3, @strSplit_Length
+-- parts; an empty path is the top level), this or last year's centers. Without inactive ones a
+-- top-level name shows while any of its rows is active, a lower one while none under the same
+-- parent is inactive.
+CREATE PROCEDURE [dbo].[SPRptCenterBusinessLogicOnLoaded_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @chkInactive_IsChecked bit = 0,
+    @strSplit_Length int = 0,
+    @txtLoc_Text nvarchar(500) = '',
+    @strSplit_0 nvarchar(100) = '',
+    @strSplit_1 nvarchar(100) = '',
+    @strSplit_2 nvarchar(100) = '',
+    @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @n int = CASE WHEN LEN(ISNULL(@txtLoc_Text, '')) = 0 THEN 0 ELSE @strSplit_Length END;
+    SELECT C.[strLevel]
+    FROM (SELECT CASE @n WHEN 0 THEN [strLvl1] WHEN 1 THEN [strLvl2] WHEN 2 THEN [strLvl3] WHEN 3 THEN [strLvl4] ELSE [strLvl5] END AS [strLevel],
+                 CAST(ISNULL([bitInactive], 0) AS int) AS [intInactive], [strLvl1], [strLvl2], [strLvl3], [strLvl4]
+          FROM [dbo].[tblCenters] WHERE ISNULL(@optCurrentYear_IsChecked, 0) = 1
+          UNION ALL
+          SELECT CASE @n WHEN 0 THEN [strLvl1] WHEN 1 THEN [strLvl2] WHEN 2 THEN [strLvl3] WHEN 3 THEN [strLvl4] ELSE [strLvl5] END,
+                 CAST(ISNULL([bitInactive], 0) AS int), [strLvl1], [strLvl2], [strLvl3], [strLvl4]
+          FROM [dbo].[tblCentersLY] WHERE ISNULL(@optCurrentYear_IsChecked, 0) = 0) C
+    WHERE C.[strLevel] IS NOT NULL
+      AND (@n < 1 OR C.[strLvl1] = @strSplit_0) AND (@n < 2 OR C.[strLvl2] = @strSplit_1)
+      AND (@n < 3 OR C.[strLvl3] = @strSplit_2) AND (@n < 4 OR C.[strLvl4] = @strSplit_3)
+    GROUP BY C.[strLevel]
+    HAVING ISNULL(@chkInactive_IsChecked, 0) = 1 OR (@n = 0 AND MIN(C.[intInactive]) = 0) OR (@n > 0 AND MAX(C.[intInactive]) = 0)
+    ORDER BY C.[strLevel];
+END
+GO
+
+-- The same list of centers for the open requisitions report (010 DAL RptGetCenterLogicOnLoaded,
+-- 001 frmRptInvOpenReqSetup), narrowed to names containing @strSearch when one is given.
+CREATE PROCEDURE [dbo].[RptGetCenterLogicOnLoaded]
+    @optCurrentYear_IsChecked bit = 1,
+    @chkInactive_IsChecked bit = 0,
+    @strSplit_Length int = 0,
+    @txtLoc_Text nvarchar(500) = '',
+    @strSplit_0 nvarchar(100) = '',
+    @strSplit_1 nvarchar(100) = '',
+    @strSplit_2 nvarchar(100) = '',
+    @strSplit_3 nvarchar(100) = '',
+    @strSearch nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @n int = CASE WHEN LEN(ISNULL(@txtLoc_Text, '')) = 0 THEN 0 ELSE @strSplit_Length END;
+    SELECT C.[strLevel]
+    FROM (SELECT CASE @n WHEN 0 THEN [strLvl1] WHEN 1 THEN [strLvl2] WHEN 2 THEN [strLvl3] WHEN 3 THEN [strLvl4] ELSE [strLvl5] END AS [strLevel],
+                 CAST(ISNULL([bitInactive], 0) AS int) AS [intInactive], [strLvl1], [strLvl2], [strLvl3], [strLvl4]
+          FROM [dbo].[tblCenters] WHERE ISNULL(@optCurrentYear_IsChecked, 0) = 1
+          UNION ALL
+          SELECT CASE @n WHEN 0 THEN [strLvl1] WHEN 1 THEN [strLvl2] WHEN 2 THEN [strLvl3] WHEN 3 THEN [strLvl4] ELSE [strLvl5] END,
+                 CAST(ISNULL([bitInactive], 0) AS int), [strLvl1], [strLvl2], [strLvl3], [strLvl4]
+          FROM [dbo].[tblCentersLY] WHERE ISNULL(@optCurrentYear_IsChecked, 0) = 0) C
+    WHERE C.[strLevel] IS NOT NULL
+      AND (@n < 1 OR C.[strLvl1] = @strSplit_0) AND (@n < 2 OR C.[strLvl2] = @strSplit_1)
+      AND (@n < 3 OR C.[strLvl3] = @strSplit_2) AND (@n < 4 OR C.[strLvl4] = @strSplit_3)
+      AND (LEN(ISNULL(@strSearch, '')) = 0 OR C.[strLevel] LIKE '%' + @strSearch + '%')
+    GROUP BY C.[strLevel]
+    HAVING ISNULL(@chkInactive_IsChecked, 0) = 1 OR (@n = 0 AND MIN(C.[intInactive]) = 0) OR (@n > 0 AND MAX(C.[intInactive]) = 0)
+    ORDER BY C.[strLevel];
+END
+GO
