@@ -58,7 +58,7 @@ namespace Palladium.BusinessService
             return Success;
         }
 
-        public IEnumerable<InvCatEntity> GetInvCategory() => Query<InvCatEntity>("SELECT * FROM tblInvCat ORDER BY strCategory", null, "strDesc=Description");
+        public IEnumerable<InvCatEntity> GetInvCategory() => Query<InvCatEntity>("SELECT *, intAlertOnMinMarginPerc AS InvAlertOnMinMarginPerc FROM tblInvCat ORDER BY strCategory", null, "strDesc=Description");
 
         public SMSControlEntity GetSMSControlData() => Single<SMSControlEntity>("SELECT * FROM tblSMSControl", null, "bitDisable=DisableSMS,lngReceiveID=ReceiveID");
 

@@ -5,7 +5,6 @@ using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;
-using NorreLio.Palladium.Common.Settings.Enums;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.CustomControls;
@@ -26,11 +25,8 @@ using System.Linq;
 using System.Runtime.Serialization;
 using System.Windows.Forms.VisualStyles;
 
-using static Palladium.Common.Enums.EnumConstants;
-using static NorreLio.Palladium.Common.Settings.Constants;
 using static Palladium.Common.Shared.SystemVariables;
 using static NorreLio.Palladium.Common.Settings.mSysVariables;
-using static NorreLio.Palladium.Common.Settings.Enums.AppEnums;
 using static NorreLio.Palladium.Common.Settings.mEntEnums;
 using static NorreLio.Palladium.Common.Tax.modTxFunctions;
 

@@ -14,7 +14,6 @@ using System.Data.SqlClient;
 using System.Linq;
 using System.Windows;
 using System.Windows.Markup;
-using ApprovalModeTables = Palladium.Common.Shared.ApprovalModeTables;
 using Palladium.Common.Enums;
 using GalaSoft.MvvmLight.Command;
 using DevExpress.Xpf.Grid;

@@ -303,10 +303,16 @@ namespace Palladium.Entities.CommonEntity
 
     public partial class MGARedeemResponseEntity : BaseEntity
     {
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
+        private string _detail;
+        public string Detail { get => _detail; set => Set(ref _detail, value); }
     }
 
     public partial class MGATokenResponseEntity : BaseEntity
     {
+        private string _token;
+        public string Token { get => _token; set => Set(ref _token, value); }
     }
 
     public partial class MaterialPickerEntity : BaseEntity

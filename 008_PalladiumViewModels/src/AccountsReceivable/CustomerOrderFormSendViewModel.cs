@@ -15,7 +15,6 @@ using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
-using Palladium.Common.Imports;
 using System.Windows.Forms;
 using Palladium.DataAccess.Repository;
 

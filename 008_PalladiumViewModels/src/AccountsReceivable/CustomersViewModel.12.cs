@@ -9,7 +9,6 @@ using System.Collections.Generic;
 using System.Data;
 using System.Linq;
 using System.Windows;
-using mDataTable = NorreLio.Palladium.Common.Settings.mDataTable;
 using mSysFunctions = NorreLio.Palladium.Common.Settings.mSysFunctions;
 
 namespace Palladium.ViewModels.AccountsReceivable

@@ -6,7 +6,6 @@ using System.Collections.ObjectModel;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Shared;
 using Palladium.DataAccess.Repository.AccountsReceivable;
-using Palladium.Common.EntityHandler;
 using Palladium.Common.Helpers;
 using System.Threading.Tasks;
 using Palladium.CustomControls;

@@ -1,5 +1,4 @@
 using Microsoft.Practices.ServiceLocation;
-using Palladium.BusinessLayer.BusinessClass.CommonAccess;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;

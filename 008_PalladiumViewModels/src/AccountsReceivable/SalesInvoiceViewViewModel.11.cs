@@ -23,7 +23,6 @@ using Palladium.Entities.AccountsReceivable;
 using Palladium.Entities.CommonEntity;
 using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Tax;
-using Excep = Palladium.Common.Shared.ExceptionMessageConstants;
 using CommonSystVar = Palladium.Common.Shared.SystemVariables;
 using GalaSoft.MvvmLight.Messaging;
 

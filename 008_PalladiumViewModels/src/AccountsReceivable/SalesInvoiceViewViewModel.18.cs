@@ -7,7 +7,6 @@ using GalaSoft.MvvmLight.CommandWpf;
 using Palladium.CustomControls;
 
 
-using Utility = Palladium.Common.Helpers.Utility;
 using PalladiumArgumentException = Palladium.Common.Helpers.ArgumentException;
 using PalladiumExceptionMessage = Palladium.Common.Shared.ExceptionMessage;
 

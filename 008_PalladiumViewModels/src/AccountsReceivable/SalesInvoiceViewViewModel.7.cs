@@ -14,7 +14,6 @@ using Palladium.Entities;
 using Palladium.Common.Helpers;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Shared;
-using static Palladium.Common.Shared.SystemMethods;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Report.CS;
 using GalaSoft.MvvmLight.Messaging;

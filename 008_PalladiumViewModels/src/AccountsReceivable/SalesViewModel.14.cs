@@ -19,7 +19,6 @@ using System.Net.Http;
 using System.Threading.Tasks;
 using System.Windows.Forms;
 using Convert = System.Convert;
-using DbType = Palladium.Common.Constants.DbType;
 using MessageBox = System.Windows.Forms.MessageBox;
 using MessageBoxButtons = System.Windows.Forms.MessageBoxButtons;
 using MessageBoxIcon = System.Windows.Forms.MessageBoxIcon;
@@ -28,7 +27,6 @@ using mSysVariables = NorreLio.Palladium.Common.Settings.mSysVariables;
 using DataColumn = System.Data.DataColumn;
 using DataRow = System.Data.DataRow;
 using DataTable = System.Data.DataTable;
-using modGlobal = NorreLio.Palladium.Common.Settings.modGlobal;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -17,7 +17,6 @@ using Palladium.Entities;
 using Palladium.Reports;
 using Palladium.Common;
 using GrapeCity.ActiveReports.Document.Extensibility;
-using static Palladium.Reports.CustomerInvoiceReport;
 using Palladium.Common.Shared;
 using GrapeCity.ActiveReports;
 using Microsoft.VisualBasic;

@@ -21,7 +21,6 @@ using Palladium.Entities;
 using Palladium.CustomControls;
 using Palladium.ViewModels.HelperClasses;
 
-using Palladium.Common.UserSettings;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 

@@ -5,7 +5,6 @@ using GalaSoft.MvvmLight.Threading;
 using Palladium.Model;
 using GalaSoft.MvvmLight;
 using System.Windows.Forms;
-using Palladium.Constants;
 
 namespace Palladium.ViewModels.ControlPanel
 {

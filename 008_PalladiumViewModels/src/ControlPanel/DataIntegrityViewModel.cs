@@ -14,7 +14,6 @@ using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Common.Shared;
 
-using Palladium.Common.Database;
 using NorreLio.Palladium.Common.Settings;
 using DevExpress.Data;
 

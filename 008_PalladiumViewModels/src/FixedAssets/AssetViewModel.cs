@@ -13,7 +13,6 @@ using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.DataAccess.Repository.FixedAssets;
 using Palladium.Entities;
 using Palladium.Reports;
-using Reports = Palladium.Entities.Reports;
 
 namespace Palladium.ViewModels.FixedAssets
 {

@@ -5,7 +5,6 @@ using System.Reflection;
 using System.Data;
 using Palladium.Common.Shared;
 using Process = System.Diagnostics.Process;
-using Res = Palladium.Common.Shared.ResourceStrings;
 using System.Diagnostics;
 using System.ServiceModel;
 using System.Reflection;

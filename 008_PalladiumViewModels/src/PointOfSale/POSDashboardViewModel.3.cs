@@ -18,7 +18,6 @@ using System.Windows.Controls;
 using DevExpress.Data.Filtering;
 using Palladium.Entities.PointOfSale;
 using DevExpress.Xpf.Spreadsheet;
-using TerminalEntity = Palladium.Entities.TerminalEntity;
 
 namespace Palladium.ViewModels.PointOfSale
 {

@@ -20,7 +20,6 @@ using System.Net.NetworkInformation;
 using System.Data;
 using System.IO.Ports;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.Common.Classes;
 using Palladium.Entities.CommonEntity;
 
 

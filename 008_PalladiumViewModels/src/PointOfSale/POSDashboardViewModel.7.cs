@@ -20,7 +20,6 @@ using Palladium.Reports;
 using Palladium.DataAccess.Repository;
 using Palladium.Common.Enums;
 using Palladium.Entities.PointOfSale;
-using static Palladium.Common.Enums.EnumCommunecation;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Settings;

@@ -20,7 +20,6 @@ using Palladium.Entities.PointOfSale;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.PointOfSale;
 using Palladium.ViewModels.ViewModels.PointOfSale;
-using Palladium.Common.Database;
 using NorreLio.Palladium.Common.Settings;
 using NorreLio.Palladium.Common.Tax;
 

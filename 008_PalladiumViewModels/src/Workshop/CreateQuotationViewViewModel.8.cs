@@ -25,7 +25,6 @@ namespace Palladium.ViewModels.Workshop
     using Palladium.ViewModels.Inventory;
     using GalaSoft.MvvmLight.Messaging;
     using GalaSoft.MvvmLight.Views;
-    using iServiceReference = Palladium.Entities.iServiceReference;
     using DevExpress.Mvvm.Native;
     using System.IO.Packaging;
     using GrapeCity.ActiveReports.Extensibility.Rendering;

@@ -3,7 +3,6 @@ using Palladium.BusinessService.Common.Helpers;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.Constants;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;

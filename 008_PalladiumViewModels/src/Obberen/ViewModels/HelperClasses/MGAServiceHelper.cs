@@ -17,7 +17,7 @@ namespace Palladium.ViewModels.HelperClasses
     /// </summary>
     public class MGAServiceHelper
     {
-        Obberen.DataAccess.Repository.ControlPanel.TenderTypesDB tenderTypesDB;
+        Palladium.DataAccess.Repository.ControlPanel.TenderTypesDB tenderTypesDB;
         #region Private Members
         private List<Entities.TenderTypesEntity> settings;
         private string request;

@@ -3,6 +3,7 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel.CompanySetup;
 using Palladium.Entities;
+using Palladium.Entities.LogIn;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
