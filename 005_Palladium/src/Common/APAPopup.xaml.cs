@@ -6,8 +6,6 @@ using System.Windows.Input;
 using System.Linq;
 using Palladium.Common;
 using GalaSoft.MvvmLight.Messaging;
-using Palladium.Common.Messages;
-using Palladium.Common.HelperClasses;
 using Palladium.Common.Shared;
 using DevExpress.Xpf.Grid;
 using DevExpress.Xpf.Editors;

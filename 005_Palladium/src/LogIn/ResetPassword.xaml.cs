@@ -1,5 +1,4 @@
 using DevExpress.Xpf.Core;
-using Palladium.Resources;
 using Palladium.ViewModels.ViewModels.LogIn;
 using Palladium.Views;
 using System.Windows;

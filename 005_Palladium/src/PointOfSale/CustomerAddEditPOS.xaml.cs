@@ -19,15 +19,12 @@ using System.Windows.Threading;
 using DevExpress.Xpf.Editors;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
-using Palladium.ViewModels.POS;
-using Palladium.ViewModels.SalesDistribution;
 using Palladium.CustomControls.Keyboard;
 using Palladium.Views.ControlPanel;
 using Palladium.ViewModels.ControlPanel;
 using DevExpress.Xpf.Core;
 using Palladium.ViewModels.HelperClasses;
 using DevExpress.Xpf.Grid;
-using Palladium.ViewModels.Common;
 
 
 namespace Palladium.PointOfSale

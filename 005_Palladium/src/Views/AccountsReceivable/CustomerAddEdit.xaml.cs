@@ -1,7 +1,6 @@
 using Palladium.Common.Enums;
 using Palladium.Common.Resources;
 using Palladium.PointOfSale;
-using Palladium.UserControls;
 using Palladium.ViewModels;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.ControlPanel;

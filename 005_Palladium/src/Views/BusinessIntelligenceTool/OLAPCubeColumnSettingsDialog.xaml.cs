@@ -17,8 +17,6 @@ using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Editors;
 using DevExpress.Xpf.PivotGrid;
 
-using PallComLibSt;
-using PallComLibTx;
 
 using Palladium.CustomControls;
 using Palladium.Common;

@@ -1,10 +1,7 @@
 using DevExpress.Xpf.Grid;
 using Palladium.Common;
 using Palladium.CustomControls;
-using Palladium.Entities.GeneralLedger.Processing;
 using Palladium.Reports;
-using Palladium.ViewModels.GeneralLedger;
-using Palladium.ViewModels.GeneralLedger.Processing;
 using System.Windows;
 using System.Windows.Input;
 

@@ -1,24 +1,16 @@
 using DevExpress.Xpf.Core;
 using DevExpress.Mvvm.Native;
 using Palladium.Common.Helpers;
-using Palladium.CustomControls.Components;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Workshop;
-using Palladium.Common.Materialized;
-using PallComLibTx.Businesslogic.Transaction;
-using PallComLibTx.Common.Materialized.Interface;
 using DevExpress.XtraPrinting;
 using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Grid;
-using Palladium.ViewModels.Accounting;
 using DevExpress.Xpf.Editors;
 using DevExpress.Xpf.Editors.Settings;
 using Palladium.CustomControls;
-using Palladium.Entities.Report;
-using PallComLibTx.Businesslogic.Accounting;
 using DevExpress.Xpf.Dialogs;
 using Palladium.Common;
-using Palladium.CustomControls.Interface;
 
 namespace Palladium.Views.Workshop
 {
