@@ -48,7 +48,8 @@ namespace Palladium.BusinessService
         /// <summary>The item's lines from the related companies (other-company vendor lines).</summary>
         public IEnumerable<InvVendorEntity> GetRelatedCompanyInv(string partNumber)
         {
-            return Query<InvVendorEntity>("SELECT * FROM tblInvVend WHERE strPartNumber = @SQPartNumber AND bitOtherCmp = 1 ORDER BY strVendName", new { SQPartNumber = partNumber });
+            return Query<InvVendorEntity>("SELECT * FROM tblInvVend WHERE strPartNumber = @SQPartNumber AND bitOtherCmp = 1 ORDER BY strVendName", new { SQPartNumber = partNumber },
+                "strVendName=VendorName,strItemDesc=ItemDescription,decDiscPerc=DiscountPercentage");
         }
 
         public int GetImageCount(string part) => Scalar<int>("SELECT ISNULL(COUNT(*), 0) FROM tblInvImg WHERE strPartNumber = @SQPart", new { SQPart = part });

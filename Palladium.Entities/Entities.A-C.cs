@@ -263,6 +263,8 @@ namespace Palladium.Entities
         public int AccType { get => _accType; set => Set(ref _accType, value); }
         private int _accClass;
         public int AccClass { get => _accClass; set => Set(ref _accClass, value); }
+        private decimal _balance;
+        public decimal Balance { get => _balance; set => Set(ref _balance, value); }
     }
 
     public partial class AccountsLegendEntity : BaseEntity
@@ -1445,6 +1447,10 @@ namespace Palladium.Entities
         public bool IsLaybyPriceList { get => _isLaybyPriceList; set => Set(ref _isLaybyPriceList, value); }
         private bool _pCAllocPerc;
         public bool PCAllocPerc { get => _pCAllocPerc; set => Set(ref _pCAllocPerc, value); }
+        private bool _pCWorkshop;
+        public bool PCWorkshop { get => _pCWorkshop; set => Set(ref _pCWorkshop, value); }
+        private bool _projWorkshop;
+        public bool ProjWorkshop { get => _projWorkshop; set => Set(ref _projWorkshop, value); }
         private bool _aRDefSP;
         public bool ARDefSP { get => _aRDefSP; set => Set(ref _aRDefSP, value); }
         private bool _aRIncludeOpenOrdersInCreditLimit;
@@ -1925,8 +1931,8 @@ namespace Palladium.Entities
         public string Email { get => _email; set => Set(ref _email, value); }
         private string _cK;
         public string CK { get => _cK; set => Set(ref _cK, value); }
-        private decimal _vAT;
-        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
+        private string _vAT;
+        public string VAT { get => _vAT; set => Set(ref _vAT, value); }
         private string _phone2;
         public string Phone2 { get => _phone2; set => Set(ref _phone2, value); }
         private string _country;
@@ -3193,6 +3199,14 @@ namespace Palladium.Entities
 
     public partial class CustomerItemEntity : BaseEntity
     {
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _customerName;
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
+        private string _itemCode;
+        public string ItemCode { get => _itemCode; set => Set(ref _itemCode, value); }
+        private string _itemDesc;
+        public string ItemDesc { get => _itemDesc; set => Set(ref _itemDesc, value); }
     }
 
     public partial class CustomerLocEntity : BaseEntity

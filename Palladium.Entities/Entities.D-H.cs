@@ -189,6 +189,14 @@ namespace Palladium.Entities
 
     public partial class DBHistEntity : BaseEntity
     {
+        private DateTime _local;
+        public DateTime Local { get => _local; set => Set(ref _local, value); }
+        private DateTime _server;
+        public DateTime Server { get => _server; set => Set(ref _server, value); }
+        private DateTime _session;
+        public DateTime Session { get => _session; set => Set(ref _session, value); }
+        private string _machineName;
+        public string MachineName { get => _machineName; set => Set(ref _machineName, value); }
     }
 
     public partial class DashbaordXMLEntity : BaseEntity
@@ -1391,6 +1399,66 @@ namespace Palladium.Entities
 
     public partial class GLSegmentFormatSetupEntity : BaseEntity
     {
+        private string _seg1Name;
+        public string Seg1Name { get => _seg1Name; set => Set(ref _seg1Name, value); }
+        private int _seg1Format;
+        public int Seg1Format { get => _seg1Format; set => Set(ref _seg1Format, value); }
+        private int _seg1Length;
+        public int Seg1Length { get => _seg1Length; set => Set(ref _seg1Length, value); }
+        private string _seg2Name;
+        public string Seg2Name { get => _seg2Name; set => Set(ref _seg2Name, value); }
+        private int _seg2Format;
+        public int Seg2Format { get => _seg2Format; set => Set(ref _seg2Format, value); }
+        private int _seg2Length;
+        public int Seg2Length { get => _seg2Length; set => Set(ref _seg2Length, value); }
+        private string _seg3Name;
+        public string Seg3Name { get => _seg3Name; set => Set(ref _seg3Name, value); }
+        private int _seg3Format;
+        public int Seg3Format { get => _seg3Format; set => Set(ref _seg3Format, value); }
+        private int _seg3Length;
+        public int Seg3Length { get => _seg3Length; set => Set(ref _seg3Length, value); }
+        private string _seg4Name;
+        public string Seg4Name { get => _seg4Name; set => Set(ref _seg4Name, value); }
+        private int _seg4Format;
+        public int Seg4Format { get => _seg4Format; set => Set(ref _seg4Format, value); }
+        private int _seg4Length;
+        public int Seg4Length { get => _seg4Length; set => Set(ref _seg4Length, value); }
+        private string _seg5Name;
+        public string Seg5Name { get => _seg5Name; set => Set(ref _seg5Name, value); }
+        private int _seg5Format;
+        public int Seg5Format { get => _seg5Format; set => Set(ref _seg5Format, value); }
+        private int _seg5Length;
+        public int Seg5Length { get => _seg5Length; set => Set(ref _seg5Length, value); }
+        private string _seg6Name;
+        public string Seg6Name { get => _seg6Name; set => Set(ref _seg6Name, value); }
+        private int _seg6Format;
+        public int Seg6Format { get => _seg6Format; set => Set(ref _seg6Format, value); }
+        private int _seg6Length;
+        public int Seg6Length { get => _seg6Length; set => Set(ref _seg6Length, value); }
+        private string _seg7Name;
+        public string Seg7Name { get => _seg7Name; set => Set(ref _seg7Name, value); }
+        private int _seg7Format;
+        public int Seg7Format { get => _seg7Format; set => Set(ref _seg7Format, value); }
+        private int _seg7Length;
+        public int Seg7Length { get => _seg7Length; set => Set(ref _seg7Length, value); }
+        private string _seg8Name;
+        public string Seg8Name { get => _seg8Name; set => Set(ref _seg8Name, value); }
+        private int _seg8Format;
+        public int Seg8Format { get => _seg8Format; set => Set(ref _seg8Format, value); }
+        private int _seg8Length;
+        public int Seg8Length { get => _seg8Length; set => Set(ref _seg8Length, value); }
+        private string _seg9Name;
+        public string Seg9Name { get => _seg9Name; set => Set(ref _seg9Name, value); }
+        private int _seg9Format;
+        public int Seg9Format { get => _seg9Format; set => Set(ref _seg9Format, value); }
+        private int _seg9Length;
+        public int Seg9Length { get => _seg9Length; set => Set(ref _seg9Length, value); }
+        private string _seg10Name;
+        public string Seg10Name { get => _seg10Name; set => Set(ref _seg10Name, value); }
+        private int _seg10Format;
+        public int Seg10Format { get => _seg10Format; set => Set(ref _seg10Format, value); }
+        private int _seg10Length;
+        public int Seg10Length { get => _seg10Length; set => Set(ref _seg10Length, value); }
     }
 
     public partial class GLSegmentSetupEntity : BaseEntity

@@ -90,6 +90,9 @@ namespace Palladium.Entities
         public int FieldIndex { get => _fieldIndex; set => Set(ref _fieldIndex, value); }
         private bool _isOptional;
         public bool IsOptional { get => _isOptional; set => Set(ref _isOptional, value); }
+        private string _fieldValue;
+        public string FieldValue { get => _fieldValue; set => Set(ref _fieldValue, value); }
+        public void SetFieldValue(string fieldValue) => FieldValue = fieldValue;
     }
 
     public partial class ImportGLTransHistoryEntity : BaseEntity
@@ -116,6 +119,18 @@ namespace Palladium.Entities
     {
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _description;
+        public string Description { get => _description; set => Set(ref _description, value); }
+        private string _locationName;
+        public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
+        private string _accountSet;
+        public string AccountSet { get => _accountSet; set => Set(ref _accountSet, value); }
+        private string _binLocation;
+        public string BinLocation { get => _binLocation; set => Set(ref _binLocation, value); }
+        private bool _inactive;
+        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
+        private bool _defaultLoc;
+        public bool DefaultLoc { get => _defaultLoc; set => Set(ref _defaultLoc, value); }
     }
 
     public partial class InvBOMEntity : BaseEntity
@@ -166,6 +181,26 @@ namespace Palladium.Entities
 
     public partial class InvBinLocEntity : BaseEntity
     {
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _desc;
+        public string Desc { get => _desc; set => Set(ref _desc, value); }
+        private string _binCode;
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
+        private string _binDesc;
+        public string BinDesc { get => _binDesc; set => Set(ref _binDesc, value); }
+        private bool _isAllowed;
+        public bool IsAllowed { get => _isAllowed; set => Set(ref _isAllowed, value); }
+        private bool _isPickingBin;
+        public bool IsPickingBin { get => _isPickingBin; set => Set(ref _isPickingBin, value); }
+        private bool _isReceivingBin;
+        public bool IsReceivingBin { get => _isReceivingBin; set => Set(ref _isReceivingBin, value); }
+        private bool _isProductionBin;
+        public bool IsProductionBin { get => _isProductionBin; set => Set(ref _isProductionBin, value); }
+        private bool _isStockingBin;
+        public bool IsStockingBin { get => _isStockingBin; set => Set(ref _isStockingBin, value); }
+        private decimal _maximumQty;
+        public decimal MaximumQty { get => _maximumQty; set => Set(ref _maximumQty, value); }
     }
 
     public partial class InvCatEntity : BaseEntity
@@ -804,6 +839,8 @@ namespace Palladium.Entities
         public string OnOrder { get => _onOrder; set => Set(ref _onOrder, value); }
         private decimal _transferOrder;
         public decimal TransferOrder { get => _transferOrder; set => Set(ref _transferOrder, value); }
+        private decimal _manuf;
+        public decimal Manuf { get => _manuf; set => Set(ref _manuf, value); }
         private string _goodsInTransit;
         public string GoodsInTransit { get => _goodsInTransit; set => Set(ref _goodsInTransit, value); }
     }
@@ -1310,10 +1347,56 @@ namespace Palladium.Entities
 
     public partial class InvVendorEntity : BaseEntity
     {
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _vendorName;
+        public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
+        private string _itemCode;
+        public string ItemCode { get => _itemCode; set => Set(ref _itemCode, value); }
+        private string _itemDescription;
+        public string ItemDescription { get => _itemDescription; set => Set(ref _itemDescription, value); }
+        private int _warrantyDays;
+        public int WarrantyDays { get => _warrantyDays; set => Set(ref _warrantyDays, value); }
+        private decimal _price;
+        public decimal Price { get => _price; set => Set(ref _price, value); }
+        private decimal _localPrice;
+        public decimal LocalPrice { get => _localPrice; set => Set(ref _localPrice, value); }
+        private decimal _discountPercentage;
+        public decimal DiscountPercentage { get => _discountPercentage; set => Set(ref _discountPercentage, value); }
+        private decimal _landedCostFactor;
+        public decimal LandedCostFactor { get => _landedCostFactor; set => Set(ref _landedCostFactor, value); }
+        private bool _preferred;
+        public bool Preferred { get => _preferred; set => Set(ref _preferred, value); }
+        private string _locName;
+        public string LocName { get => _locName; set => Set(ref _locName, value); }
+        private decimal _avail;
+        public decimal Avail { get => _avail; set => Set(ref _avail, value); }
     }
 
     public partial class InvVendorMappingEntity : BaseEntity
     {
+        private string _vendorName;
+        public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _vendName;
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
+        private string _itemCode;
+        public string ItemCode { get => _itemCode; set => Set(ref _itemCode, value); }
+        private string _itemDesc;
+        public string ItemDesc { get => _itemDesc; set => Set(ref _itemDesc, value); }
+        private string _warrantyDays;
+        public string WarrantyDays { get => _warrantyDays; set => Set(ref _warrantyDays, value); }
+        private string _price;
+        public string Price { get => _price; set => Set(ref _price, value); }
+        private string _localPrice;
+        public string LocalPrice { get => _localPrice; set => Set(ref _localPrice, value); }
+        private string _discPerc;
+        public string DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
+        private string _landedCostFactor;
+        public string LandedCostFactor { get => _landedCostFactor; set => Set(ref _landedCostFactor, value); }
+        private string _preferred;
+        public string Preferred { get => _preferred; set => Set(ref _preferred, value); }
     }
 
     public partial class InvVendorPickerEntity : BaseEntity
@@ -2526,8 +2609,8 @@ namespace Palladium.Entities
         public string CustomerDescription { get => _customerDescription; set => Set(ref _customerDescription, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private List<PriceListByStartEndDateEntity> _lines;
-        public List<PriceListByStartEndDateEntity> Lines { get => _lines; set => Set(ref _lines, value); }
+        private List<KenyaLinesEntity> _lines;
+        public List<KenyaLinesEntity> Lines { get => _lines; set => Set(ref _lines, value); }
         private decimal _discountAmount;
         public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private decimal _discountPer;
@@ -2638,6 +2721,9 @@ namespace Palladium.Entities
     {
         private string _invNumber;
         public string InvNumber { get => _invNumber; set => Set(ref _invNumber, value); }
+        private bool _isEdited;
+        /// <summary>Marks the numbers as changed by the user, or (false) as just loaded.</summary>
+        public void SetIsEditedFlag(bool isEdited) => _isEdited = isEdited;
         private string _cNNumber;
         public string CNNumber { get => _cNNumber; set => Set(ref _cNNumber, value); }
         private string _sONumber;

@@ -133,6 +133,10 @@ namespace Palladium.Entities
 
     public partial class SMSSearchNumberEntity : BaseEntity
     {
+        private string _name;
+        public string Name { get => _name; set => Set(ref _name, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
     }
 
     public partial class SOEdconEntity : BaseEntity
@@ -457,6 +461,8 @@ namespace Palladium.Entities
         public decimal TaxableAmount { get => _taxableAmount; set => Set(ref _taxableAmount, value); }
         private bool _isVisibleUsedQtyTooltip;
         public bool IsVisibleUsedQtyTooltip { get => _isVisibleUsedQtyTooltip; set => Set(ref _isVisibleUsedQtyTooltip, value); }
+        private string _usedQtyColumnTooltip;
+        public string UsedQtyColumnTooltip { get => _usedQtyColumnTooltip; set => Set(ref _usedQtyColumnTooltip, value); }
         private bool _isVoucherEnabled;
         public bool IsVoucherEnabled { get => _isVoucherEnabled; set => Set(ref _isVoucherEnabled, value); }
         private string _voucherCode;
@@ -609,8 +615,8 @@ namespace Palladium.Entities
         public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private string _salesEntities;
-        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
+        private ObservableCollection<SalesEntity> _salesEntities;
+        public ObservableCollection<SalesEntity> SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private byte _transactionType;
         public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private decimal _vAT;
@@ -1638,6 +1644,24 @@ namespace Palladium.Entities
 
     public partial class SerialNumberTrackingEntity : BaseEntity
     {
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private int _type;
+        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _serialNumber;
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
+        private DateTime _updatedDate;
+        public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
+        private string _location;
+        public string Location { get => _location; set => Set(ref _location, value); }
+        private bool _isExpired;
+        public bool IsExpired { get => _isExpired; set => Set(ref _isExpired, value); }
+        private DateTime? _expiryDate;
+        public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
+        private decimal _quantity;
+        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
+        private string _binCode;
+        public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
     }
 
     public partial class SerialNumbersListEntity : BaseEntity
@@ -2098,6 +2122,14 @@ namespace Palladium.Entities
 
     public partial class TaxCodeExtDefEntity : BaseEntity
     {
+        private string _taxName;
+        public string TaxName { get => _taxName; set => Set(ref _taxName, value); }
+        private int _taxStatus;
+        public int TaxStatus { get => _taxStatus; set => Set(ref _taxStatus, value); }
+        private string _salesAcct;
+        public string SalesAcct { get => _salesAcct; set => Set(ref _salesAcct, value); }
+        private string _purchAcct;
+        public string PurchAcct { get => _purchAcct; set => Set(ref _purchAcct, value); }
     }
 
     public partial class TaxCodeExtEntity : BaseEntity
@@ -3709,13 +3741,13 @@ namespace Palladium.Entities
     public partial class VendorMappingEntity : BaseEntity
     {
         private string _selectedField;
-        public string SelectedField { get => _selectedField; set => Set(ref _selectedField, value); }
+        /// <summary>The field chosen for the label; each choice raises eventPropertyChanged.</summary>
+        public string SelectedField { get => _selectedField; set { Set(ref _selectedField, value); eventPropertyChanged?.Invoke(); } }
         private string _labelText;
         public string LabelText { get => _labelText; set => Set(ref _labelText, value); }
-        private string _propertyChangedEventHandler;
-        public string PropertyChangedEventHandler { get => _propertyChangedEventHandler; set => Set(ref _propertyChangedEventHandler, value); }
-        private string _eventPropertyChanged;
-        public string eventPropertyChanged { get => _eventPropertyChanged; set => Set(ref _eventPropertyChanged, value); }
+        public delegate void PropertyChangedEventHandler();
+        /// <summary>The vendor field-mapping page re-checks its Save button on it.</summary>
+        public event PropertyChangedEventHandler eventPropertyChanged;
     }
 
     public partial class VendorMasterEntity : BaseEntity

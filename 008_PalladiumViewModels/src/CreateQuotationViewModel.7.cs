@@ -10,7 +10,6 @@ using System.Linq;
 using System.Windows.Forms;
 using DevExpress.Xpf.Grid;
 using NorreLio.Palladium.Common.Tax;
-using Palladium.BusinessService.HelperService;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common;
 

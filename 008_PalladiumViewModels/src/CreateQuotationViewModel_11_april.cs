@@ -12,7 +12,6 @@ using GrapeCity.ActiveReports.Export.Pdf.Section;
 using GrapeCity.ActiveReports.Export.Word.Section;
 using Newtonsoft.Json;
 using NorreLio.Palladium.Common.Settings;
-using Palladium.BusinessService.HelperService;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;

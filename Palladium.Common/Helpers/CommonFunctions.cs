@@ -39,13 +39,13 @@ namespace Palladium.Common.Helpers
         #region Dates and numbers
 
         /// <summary>A date as "yyyy-MM-dd", the form the Web API routes and SQL take.</summary>
-        public static string ConvertToUniversalDateFormat(this DateTime date)
+        public static string ConvertToUniversalDateFormat(DateTime date)
         {
             return date.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture);
         }
 
         /// <summary>As above; no date gives an empty string.</summary>
-        public static string ConvertToUniversalDateFormat(this DateTime? date)
+        public static string ConvertToUniversalDateFormat(DateTime? date)
         {
             return date.HasValue ? ConvertToUniversalDateFormat(date.Value) : string.Empty;
         }

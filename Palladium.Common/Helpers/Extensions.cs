@@ -10,6 +10,14 @@ namespace Palladium.Common.Helpers
     /// </summary>
     public static class Extensions
     {
+        /// <summary>
+        /// The date as CommonFunctions.ConvertToUniversalDateFormat writes it; the repositories call
+        /// it both ways, on the date and through "using static CommonFunctions".
+        /// </summary>
+        public static string ConvertToUniversalDateFormat(this System.DateTime date) => CommonFunctions.ConvertToUniversalDateFormat(date);
+
+        public static string ConvertToUniversalDateFormat(this System.DateTime? date) => CommonFunctions.ConvertToUniversalDateFormat(date);
+
         /// <summary>The object as JSON text.</summary>
         public static string JSONSerilaize<T>(this T value)
         {

@@ -101,6 +101,14 @@ namespace Palladium.Entities.CommonEntity
 
     public partial class EFDInvoiceEntity : BaseEntity
     {
+        private bool _isZambiaTransaction;
+        public bool IsZambiaTransaction { get => _isZambiaTransaction; set => Set(ref _isZambiaTransaction, value); }
+        private int _transactionType;
+        public int TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
+        private string _requestData;
+        public string RequestData { get => _requestData; set => Set(ref _requestData, value); }
+        private string _responseData;
+        public string ResponseData { get => _responseData; set => Set(ref _responseData, value); }
     }
 
     public partial class EFDRegisterSettingsEntity : BaseEntity

@@ -115,6 +115,8 @@ namespace Palladium.Entities.PointOfSale
     {
         private string _strPartNumber;
         public string strPartNumber { get => _strPartNumber; set => Set(ref _strPartNumber, value); }
+        private string _strDesc;
+        public string strDesc { get => _strDesc; set => Set(ref _strDesc, value); }
     }
 
     public partial class DocumentsEmailDetails : BaseEntity
@@ -425,8 +427,8 @@ namespace Palladium.Entities.PointOfSale
     {
         private string _drawerName;
         public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
-        private string _status;
-        public string Status { get => _status; set => Set(ref _status, value); }
+        private int _status;
+        public int Status { get => _status; set => Set(ref _status, value); }
         private string _statusText;
         public string StatusText { get => _statusText; set => Set(ref _statusText, value); }
         private int? _offlineTerminalId;
@@ -663,16 +665,16 @@ namespace Palladium.Entities.PointOfSale
         public string ScreenDescription { get => _screenDescription; set => Set(ref _screenDescription, value); }
         private bool _isDefault;
         public bool IsDefault { get => _isDefault; set => Set(ref _isDefault, value); }
-        private string _profileImgEntities;
-        public string ProfileImgEntities { get => _profileImgEntities; set => Set(ref _profileImgEntities, value); }
+        private ObservableCollection<ProfileImgEntity> _profileImgEntities;
+        public ObservableCollection<ProfileImgEntity> ProfileImgEntities { get => _profileImgEntities; set => Set(ref _profileImgEntities, value); }
     }
 
     public partial class ProfileImgEntity : BaseEntity
     {
-        private string _imgData;
-        public string imgData { get => _imgData; set => Set(ref _imgData, value); }
-        private long _defaultImage;
-        public long DefaultImage { get => _defaultImage; set => Set(ref _defaultImage, value); }
+        private byte[] _imgData;
+        public byte[] imgData { get => _imgData; set => Set(ref _imgData, value); }
+        private bool _defaultImage;
+        public bool DefaultImage { get => _defaultImage; set => Set(ref _defaultImage, value); }
         private int _image_ID;
         public int Image_ID { get => _image_ID; set => Set(ref _image_ID, value); }
     }

@@ -196,7 +196,7 @@ static class Functions
         F("tsql_xmltext", a => a[0] == null ? null : Str(a[0]).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"));
         F("tsql_object_id", a => a[0] == null ? null : s.ObjectId(Str(a[0]), a[1] == null ? null : Str(a[1])), false);
         F("tsql_type_name", a => a[0] == null ? null : SqlType.TypeIds.FirstOrDefault(t => t.Value == L(a[0])).Key);
-        F("tsql_type_id", a => a[0] == null || !SqlType.TypeIds.TryGetValue(Str(a[0]).ToLowerInvariant(), out var id) ? null : (object)(long)id);
+        F("tsql_type_id", a => a[0] == null ? null : SqlType.TypeIds.TryGetValue(Str(a[0]).ToLowerInvariant(), out var id) ? (long)id : s.ObjectId(Str(a[0]), "TT"), false);
         F("tsql_var", a => s.GetVar(s.LiveFrame, (string)a[0]).Value, false);
         s.Conn.CreateFunction("tsql_udf", (object[] args) =>
         {

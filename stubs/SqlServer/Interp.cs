@@ -234,6 +234,11 @@ sealed partial class Session
                 StoreObject(fn, fn.Name.BaseIdentifier.Value, fn.ReturnType is ScalarFunctionReturnType ? "FN" : fn.ReturnType is SelectFunctionReturnType ? "IF" : "TF");
                 break;
             case TriggerStatementBody tr: StoreObject(tr, tr.Name.BaseIdentifier.Value, "TR"); break;
+            case CreateTypeTableStatement tt: StoreObject(tt, tt.Name.BaseIdentifier.Value, "TT"); break;
+            case DropTypeStatement d:
+                if (FindObject(d.Name.BaseIdentifier.Value).st is CreateTypeTableStatement || !d.IsIfExists)
+                    DropObjects(new List<SchemaObjectName> { d.Name }, d.IsIfExists, "type");
+                break;
             case DropProcedureStatement d: DropObjects(d.Objects, d.IsIfExists, "procedure"); break;
             case DropFunctionStatement d: DropObjects(d.Objects, d.IsIfExists, "function"); break;
             case DropTriggerStatement d: DropObjects(d.Objects, d.IsIfExists, "trigger"); break;
@@ -1054,7 +1059,7 @@ sealed partial class Session
 
     void StoreObject(TSqlStatement st, string name, string type)
     {
-        bool create = st is CreateProcedureStatement or CreateFunctionStatement or CreateTriggerStatement;
+        bool create = st is CreateProcedureStatement or CreateFunctionStatement or CreateTriggerStatement or CreateTypeTableStatement;
         bool alter = st is AlterProcedureStatement or AlterFunctionStatement or AlterTriggerStatement;
         var existing = Scalar("SELECT type FROM __tsql_objects WHERE name = $n", ("$n", name));
         if (create && (existing != null || ObjectExists(name, "table") || ObjectExists(name, "view")))
@@ -1201,16 +1206,26 @@ sealed partial class Session
             var t = TypeFromRef(p.DataType);
             frame.Vars[pn] = new Variable(t, null);
             frame.OutputOrder.Add(pn);
-            int idx = args.FindIndex(a => a.name.TrimStart('@').Equals(pn, StringComparison.OrdinalIgnoreCase));
+            // names compare as SQL Server compares them: without trailing blanks, ignoring case
+            int idx = args.FindIndex(a => a.name.TrimStart('@').TrimEnd().Equals(pn, StringComparison.OrdinalIgnoreCase));
             if (idx < 0 && pos < args.Count && args[pos].name.Length == 0) idx = pos;
             pos++;
+            if (p.DataType is UserDataTypeReference udt && FindObject(udt.Name.BaseIdentifier.Value).st is CreateTypeTableStatement tableType)
+            {
+                // a table-valued parameter: a read-only table variable holding the rows sent
+                frame.Vars.Remove(pn);
+                frame.OutputOrder.Remove(pn);
+                if (idx >= 0) used.Add(idx);
+                BindTableParameter(frame, p.VariableName.Value, tableType, idx >= 0 ? args[idx].value as SqlType.TableRows : null);
+                continue;
+            }
             if (idx >= 0 && args[idx].value != DefaultMarker) { used.Add(idx); frame.Vars[pn].Value = t.ToStorage(args[idx].value); }
             else if (p.Value != null) frame.Vars[pn].Value = t.ToStorage(Eval(p.Value, frame));
             else if (idx < 0 && p.Modifier != ParameterModifier.Output)
                 throw new SqlError(201, $"Procedure or function '{bare}' expects parameter '@{pn}', which was not supplied.");
         }
         for (int i = 0; i < args.Count; i++)
-            if (!used.Contains(i) && args[i].name.Length > 0 && !proc.Parameters.Any(p => p.VariableName.Value.Equals("@" + args[i].name.TrimStart('@'), StringComparison.OrdinalIgnoreCase)))
+            if (!used.Contains(i) && args[i].name.Length > 0 && !proc.Parameters.Any(p => p.VariableName.Value.Equals("@" + args[i].name.TrimStart('@').TrimEnd(), StringComparison.OrdinalIgnoreCase)))
                 throw new SqlError(8145, $"{args[i].name} is not a parameter for procedure {bare}.");
         var savedNoCount = NoCount;
         try
@@ -1220,6 +1235,23 @@ sealed partial class Session
         }
         catch (ReturnSignal r) { return r.Value ?? 0L; }
         finally { NoCount = savedNoCount; }
+    }
+
+    void BindTableParameter(Frame frame, string name, CreateTypeTableStatement type, SqlType.TableRows rows)
+    {
+        string table = $"{name}#{Spid}_{++_tableVarCounter}";
+        CreateTable(table, type.Definition, true);
+        frame.TableVars[name] = table;
+        frame.Temp.Add(table);
+        if (rows == null) return;
+        var cols = type.Definition.ColumnDefinitions.Where(c => c.ComputedColumnExpression == null && c.IdentityOptions == null).ToList();
+        foreach (var row in rows)
+        {
+            var g = new SqlGen(this, frame);
+            var values = cols.Select((c, i) => Conv(new ColInfo(c.ColumnIdentifier.Value, TypeFromRef(c.DataType)), g.P(i < row.Length ? row[i] : null)));
+            using var cmd = g.Command($"INSERT INTO temp.{SqlGen.Q(table)} ({string.Join(", ", cols.Select(c => SqlGen.Q(c.ColumnIdentifier.Value)))}) VALUES ({string.Join(", ", values)})");
+            cmd.ExecuteNonQuery();
+        }
     }
 
     bool SystemProcedure(string name, List<(string name, object value, bool output, SqlType type)> args, Frame frame, out object result)

@@ -337,7 +337,10 @@ sealed class SqlType
     /// <summary>Reads a parameter's TYPE_INFO and value from an RPC request.</summary>
     public static (SqlType, object) ReadParameter(TdsReader r) => ReadValue(r, ReadTypeInfo(r));
 
-    public sealed class TypeInfo { public byte Tag; public int Max, Precision, Scale; }
+    public sealed class TypeInfo { public byte Tag; public int Max, Precision, Scale; public string TypeName; public List<TypeInfo> Columns; public List<bool> Defaults; }
+
+    /// <summary>The rows of a table-valued parameter, in the order of the table type's columns.</summary>
+    public sealed class TableRows : List<object[]> { public string TypeName; }
 
     /// <summary>TYPE_INFO as RPC parameters and bulk-load column metadata carry it.</summary>
     public static TypeInfo ReadTypeInfo(TdsReader r)
@@ -364,6 +367,31 @@ sealed class SqlType
             case 0xF1:
                 if (r.Byte() != 0) { r.BVarChar(); r.BVarChar(); r.UsVarChar(); }
                 break;
+            case 0xF3:
+            {
+                // TVP_TYPE_INFO: database, schema and type name (empty when the client names none),
+                // then the column metadata (0xFFFF for a null table) and the optional ordering tokens.
+                r.BVarChar(); r.BVarChar(); ti.TypeName = r.BVarChar();
+                ti.Columns = new List<TypeInfo>();
+                ti.Defaults = new List<bool>();
+                int n = r.UShort();
+                if (n != 0xFFFF)
+                    for (int i = 0; i < n; i++)
+                    {
+                        r.UInt();
+                        ti.Defaults.Add((r.UShort() & 0x200) != 0);
+                        ti.Columns.Add(ReadTypeInfo(r));
+                        r.BVarChar();
+                    }
+                while (r.Data[r.Pos] != 0)
+                {
+                    byte token = r.Byte();
+                    int count = r.UShort();
+                    r.Bytes(token == 0x10 ? count * 3 : count * 2);
+                }
+                r.Byte();
+                break;
+            }
             default:
                 throw new SqlError(8016, $"The incoming tabular data stream (TDS) protocol stream is incorrect. Type 0x{ti.Tag:X2} is not supported.");
         }
@@ -375,6 +403,18 @@ sealed class SqlType
         byte t = ti.Tag;
         switch (t)
         {
+            case 0xF3:
+            {
+                var rows = new TableRows { TypeName = ti.TypeName };
+                while (r.Byte() == 0x01)
+                {
+                    var row = new object[ti.Columns.Count];
+                    for (int i = 0; i < row.Length; i++)
+                        if (!ti.Defaults[i]) row[i] = ReadValue(r, ti.Columns[i]).Item2;
+                    rows.Add(row);
+                }
+                return (new SqlType("table"), rows);
+            }
             case 0x30: return (new SqlType("tinyint"), (long)r.Byte());
             case 0x32: return (Bit, (long)r.Byte());
             case 0x34: return (new SqlType("smallint"), (long)(short)r.UShort());

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Search dialog. It closes with OK only through the Select button, and that button is enabled only
 ''' while a row is selected.

@@ -1,14 +1,14 @@
-Imports NorreLio.Obberen
-Imports NorreLio.Obberen.Common
-Imports Obberen.Controls
+Imports NorreLio.Palladium
+Imports NorreLio.Palladium.Common
+Imports Palladium.Controls
 Imports System.IO
 Imports System.Xml
 Imports DevExpress.XtraGrid.Views.Grid
-Imports Obberen.Controls.InteropHelper
+Imports Palladium.Controls.InteropHelper
 Imports System.Threading
-Imports Obberen.DAL
+Imports Palladium.DAL
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmCustomerPickerNew
 
     Friend strCustNumberPicked As String
@@ -36,7 +36,7 @@ Public Class frmCustomerPickerNew
     Friend listCustNamePicked As New Dictionary(Of String, String)
     Private myAdvSearchForm As frmCustomerAdvSearch
     Dim strOptionalSearch As String = ""
-    Dim objDal As Global.Obberen.DAL.DAL = New Global.Obberen.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+    Dim objDal As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
     ''' <summary>
     ''' Reval Day end date
@@ -418,7 +418,7 @@ Public Class frmCustomerPickerNew
     End Function
 
     Private Function GetMaxCustomerUpdateDate() As DateTime
-        If objDal Is Nothing Then objDal = New Global.Obberen.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        If objDal Is Nothing Then objDal = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
         Dim dateModified As Date?
         Try
             dateModified = objDal.GetMaxLastUpdatedDateOfCustomers()
@@ -503,7 +503,7 @@ Public Class frmCustomerPickerNew
         dt.Clear()
 
         If objDal Is Nothing Then
-            objDal = New Global.Obberen.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            objDal = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
         End If
 
         dt = objDal.GetDataTableFromStoredProcedure("SPGetCustomers", _params.ToArray())

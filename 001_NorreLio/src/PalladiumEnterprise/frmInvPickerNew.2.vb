@@ -4,7 +4,7 @@ Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.mEnum
 Imports NorreLio.PalladiumEnterprise.Enumerations
 Imports NorreLio.Palladium.Status.ReturnCodes
-Imports NorreLio.RennoLia
+Imports RennoLia
 Imports NorreLio.Palladium.Utilities
 Imports System.Windows.Forms
 Imports System.Linq.Expressions

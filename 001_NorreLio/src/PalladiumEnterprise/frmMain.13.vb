@@ -346,8 +346,7 @@ Partial Public Class frmMain
     Private Sub btnPriceCheck_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPriceCheck.Click
         HideWPFLandingPage(sender)
         Try
-            Dim frm As New frmPriceCheck("", "")
-            frm.Show()
+            OpenModuleForm("frmPriceCheck", "", "")
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         End Try

@@ -1,4 +1,3 @@
-using Palladium.Common.Messages;
 using Palladium.ViewModels.ViewModels.Workshop.Maintenance;
 using System.Windows;
 

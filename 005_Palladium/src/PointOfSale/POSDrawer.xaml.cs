@@ -7,14 +7,12 @@ namespace Palladium.PointOfSale
     using DevExpress.Xpf.Editors;
     using Palladium.CustomControls.Keyboard;
     using Palladium.Entities;
-    using Palladium.Entities.Entity.PointOfSale;
     using Palladium.Entities.PointOfSale;
     using Palladium.ViewModels;
     using Palladium.ViewModels.ControlPanel;
     using Palladium.ViewModels.ViewModels.PointOfSale;
     using Palladium.Views;
     using Palladium.Views.ControlPanel;
-    using PallComLibTx.CorporatePro.ProfitCenter;
 
     /// <summary>
     /// This class represents POSDrawer.

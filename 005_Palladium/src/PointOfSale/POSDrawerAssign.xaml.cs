@@ -1,7 +1,6 @@
 using Palladium.Entities;
 using Palladium.ViewModels;
 using Palladium.ViewModels.ViewModels.PointOfSale;
-using PallComLibTx.CorporatePro.ProfitCenter;
 using System.Windows;
 using Palladium.ViewModels.HelperClasses;
 

@@ -1,6 +1,5 @@
 using Palladium.CustomControls.Keyboard;
 using Palladium.ViewModels;
-using Palladium.ViewModels.Helper;
 using Palladium.ViewModels.HelperClasses;
 using DevExpress.Xpf.Core.ConditionalFormatting;
 using DevExpress.Xpf.Editors;

@@ -1,5 +1,4 @@
 using DevExpress.Xpf.Grid;
-using Palladium.Shared;
 using Palladium.ViewModels;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.HelperClasses;
@@ -11,7 +10,6 @@ using System.Windows.Controls;
 using System.IO;
 using System.Xml.Serialization;
 using DevExpress.Xpf.Bars;
-using Palladium.Server;
 
 namespace Palladium.Views
 {

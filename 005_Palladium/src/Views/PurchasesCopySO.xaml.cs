@@ -1,7 +1,5 @@
 using DevExpress.Data;
-using Palladium.Common.Interfaces;
 using Palladium.Entities;
-using Palladium.Reports.Interfaces;
 using Palladium.ViewModels;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.Views.AccountsReceivable;

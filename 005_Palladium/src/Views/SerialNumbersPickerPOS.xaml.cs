@@ -1,7 +1,5 @@
 using DevExpress.Xpf.Grid;
-using Palladium.CustomControls.Properties;
 using Palladium.Entities;
-using Palladium.Shared;
 using Palladium.ViewModels;
 using Palladium.ViewModels.HelperClasses;
 using System;

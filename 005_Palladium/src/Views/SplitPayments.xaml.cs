@@ -10,8 +10,6 @@ using System.Windows.Controls;
 using System.Windows.Media;
 using MessageBox = System.Windows.MessageBox;
 using System.Windows.Threading;
-using PallComLibTx;
-using PallComLibSt;
 using Palladium.Common.Shared;
 using Palladium.Entities;
 using Palladium.Entities.ControlPanel;

@@ -11,7 +11,6 @@ using Palladium.Common.Shared;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.BusinessService.HelperService;
 using System.Windows;
 using Palladium.CustomControls;
 

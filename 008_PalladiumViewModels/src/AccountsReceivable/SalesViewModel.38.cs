@@ -18,7 +18,6 @@ using GrapeCity.ActiveReports.Export.Pdf;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.CommandWpf;
 using GalaSoft.MvvmLight.Messaging;
-using Palladium.BusinessService.HelperService;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;

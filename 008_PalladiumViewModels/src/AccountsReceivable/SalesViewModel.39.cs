@@ -20,7 +20,6 @@ namespace Palladium.ViewModels.AccountsReceivable
     using GrapeCity.ActiveReports.Document;
     using GrapeCity.ActiveReports.Expressions.ExpressionObjectModel;
     using GrapeCity.ActiveReports.Export.Pdf.Section;
-    using Palladium.BusinessService.HelperService;
     using Palladium.Common;
     using Palladium.Common.Enums;
     using NorreLio.Palladium.Common.Settings;

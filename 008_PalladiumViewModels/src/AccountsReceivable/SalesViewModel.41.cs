@@ -12,7 +12,6 @@ using System.ComponentModel;
 using DevExpress.Xpf.Editors.Settings;
 using DevExpress.Xpf.Grid;
 using Microsoft.Practices.ServiceLocation;
-using Palladium.BusinessService.HelperService;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

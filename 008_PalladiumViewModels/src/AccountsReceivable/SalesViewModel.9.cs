@@ -9,7 +9,6 @@ using System.Windows.Documents;
 using System.Windows.Forms;
 using System.Windows.Shapes;
 using Palladium.BusinessService;
-using Palladium.BusinessService.HelperService;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;

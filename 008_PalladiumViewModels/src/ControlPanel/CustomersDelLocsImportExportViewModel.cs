@@ -12,7 +12,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
 using System.Windows.Forms;
 using Application = System.Windows.Application;
 

@@ -13,7 +13,6 @@ using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
-using PVector = Palladium.BusinessService.Vector;
 using Palladium.Entities.ControlPanel;
 using System.Threading.Tasks;
 using Palladium.DataAccess.Repository;

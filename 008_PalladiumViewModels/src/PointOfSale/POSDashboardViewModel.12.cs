@@ -1,6 +1,5 @@
 using Microsoft.CSharp.RuntimeBinder;
 using Palladium.BusinessService;
-using Palladium.BusinessService.HelperService;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;

@@ -1,4 +1,3 @@
-using Palladium.BusinessService.HelperService;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;

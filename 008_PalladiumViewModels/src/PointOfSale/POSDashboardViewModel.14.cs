@@ -13,7 +13,6 @@ using Palladium.Common.Helpers;
 using System.Windows.Forms;
 using Palladium.CustomControls;
 using System.IO;
-using Palladium.BusinessService.HelperService;
 using NorreLio.Palladium.Common.Settings;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document;

@@ -16,7 +16,6 @@ using GalaSoft.MvvmLight.Ioc;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document;
 using GrapeCity.ActiveReports.Export.Pdf.Page;
-using Palladium.Business;
 using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.Entities;
 using Palladium.Entities.PointOfSale;
@@ -38,7 +37,6 @@ using DevExpress.Mvvm.Native;
 using Palladium.DataAccess;
 using Palladium.Common.Enums.ModuleBased.PointOfSale;
 using NorreLio.Palladium.Common.Settings;
-using Columns = Palladium.Entities.PointOfSale.Columns;
 using ParameterValue = GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue;
 
 namespace Palladium.ViewModels.PointOfSale

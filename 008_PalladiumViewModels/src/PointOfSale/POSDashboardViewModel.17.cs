@@ -24,7 +24,6 @@ using System.Data;
 using GalaSoft.MvvmLight.Command;
 using GrapeCity.ActiveReports.Viewer.Win.Internal;
 using Palladium.BusinessService;
-using Palladium.BusinessService.HelperService;
 
 
 namespace Palladium.ViewModels.PointOfSale

@@ -6,7 +6,6 @@ using Palladium.DataAccess.Repository.PointOfSale;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Entities.PointOfSale;
-using Palladium.Reports.POS;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.PointOfSale;
 using Palladium.Common.Helpers;

@@ -2,7 +2,6 @@ using DevExpress.Xpf.Core;
 using GalaSoft.MvvmLight.Command;
 using Microsoft.VisualBasic;
 using Newtonsoft.Json;
-using Palladium.BusinessService.BusinessServices;
 using Palladium.Common.Shared;
 using Palladium.Entities;
 using System;

@@ -20,6 +20,7 @@ namespace DevExpress.Xpf.Editors
     public enum PopupFooterButtons { None, OkCancel, Close, Ok }
     public enum PopupCloseMode { Normal, Cancel }
     public enum InvalidValueBehavior { None, WaitForValidValue, AllowLeaveEditor }
+    public enum AutoCompleteType { None, Strong }
 
     public class EditValueChangedEventArgs : RoutedEventArgs
     {
@@ -199,7 +200,7 @@ namespace DevExpress.Xpf.Editors
         public bool ImmediatePopup { get; set; }
         public bool IncrementalFiltering { get; set; }
         public bool ValidateOnMarkupConversionErrors { get; set; }
-        public bool MaskAutoComplete { get; set; }
+        public AutoCompleteType MaskAutoComplete { get; set; }
         public string AutoSearchText { get; set; }
         public ObservableCollection<object> SelectedItems { get; } = new ObservableCollection<object>();
 

@@ -252,7 +252,33 @@ namespace DevExpress.Xpf.RichEdit
         public string Text { get; set; }
         public string HtmlText { get; set; }
         public string RtfText { get; set; }
-        public object Document { get; set; }
+        public RichEditDocument Document { get; }
+
+        public RichEditControl() { Document = new RichEditDocument(this); }
+    }
+
+    /// <summary>The control's document: the caret and the RTF inserted at a position.</summary>
+    public class RichEditDocument
+    {
+        readonly RichEditControl owner;
+        internal RichEditDocument(RichEditControl owner) { this.owner = owner; }
+
+        public DocumentPosition CaretPosition { get; set; } = new DocumentPosition(0);
+
+        /// <summary>Inserts RTF content at the position; into an empty document it becomes the content.</summary>
+        public void InsertRtfText(DocumentPosition position, string rtfText)
+        {
+            string text = owner.RtfText ?? "";
+            int at = Math.Min(position.ToInt(), text.Length);
+            owner.RtfText = text.Length == 0 ? rtfText : text.Insert(at, rtfText ?? "");
+        }
+    }
+
+    public class DocumentPosition
+    {
+        readonly int offset;
+        public DocumentPosition(int offset) { this.offset = offset; }
+        public int ToInt() => offset;
     }
 }
 

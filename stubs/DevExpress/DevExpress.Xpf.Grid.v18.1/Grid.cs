@@ -219,6 +219,11 @@ namespace DevExpress.Xpf.Grid
         public object SelectedItem { get; set; }
         public IList SelectedItems { get; set; } = new ObservableCollection<object>();
         public ColumnBase CurrentColumn { get; set; }
+        public int FocusedRowHandle
+        {
+            get => View?.FocusedRowHandle ?? InvalidRowHandle;
+            set { if (View != null) View.FocusedRowHandle = value; }
+        }
         public CriteriaOperator FixedFilter { get; set; }
         public static bool AllowInfiniteGridSize { get; set; }
         public object CurrentCellValue

@@ -36,9 +36,6 @@ namespace Palladium.Tests.Repository
         [Fact]
         public async Task LocationPickerShowsTheUsersLocationsWithTransfersAndGoodsInTransit()
         {
-            // CreateDB's tblInvTrfDoc has no bitWarehouseTrf yet (frmInvTransfer reads it).
-            if (System.Convert.ToInt32(Run("SELECT COUNT(*) FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblInvTrfDoc' AND COLUMN_NAME = 'bitWarehouseTrf'")) == 0)
-                Run("ALTER TABLE tblInvTrfDoc ADD bitWarehouseTrf bit");
             Run("INSERT INTO tblInvLoc (strLocName, intType) VALUES ('MAIN', 0); INSERT INTO tblInvLoc (strLocName, intType) VALUES ('VAN', 1); INSERT INTO tblInvLoc (strLocName, intType) VALUES ('SAFE', 0);" +
                 "INSERT INTO tblInvLocSec (strLocName, strUserName) VALUES ('SAFE', 'ann');" +
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail) VALUES ('P1', 'MAIN', 10, 2, 8); INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand) VALUES ('P1', 'VAN', 1); INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand) VALUES ('P1', 'SAFE', 4);" +

@@ -2560,7 +2560,9 @@ CREATE TABLE [dbo].[tblTaxCodeExt] (
     [decRate] decimal(19,4) NULL DEFAULT 0,
     [bitIncluded] bit NULL DEFAULT 0,
     [strTaxName] nvarchar(255) NULL,
-    [intStatus] int NULL
+    [intStatus] int NULL,
+    [bitRefundable] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
 )
 GO
 
@@ -5187,7 +5189,8 @@ CREATE TABLE [dbo].[tblInvTrfDoc] (
     [dteRequiredDate] datetime NULL,
     [decTotal] decimal(19,4) NULL DEFAULT 0,
     [intAccount] nvarchar(100) NULL,
-    [strTrfRecDocID] nvarchar(100) NULL
+    [strTrfRecDocID] nvarchar(100) NULL,
+    [bitWarehouseTrf] bit NULL DEFAULT 0
 )
 GO
 
@@ -17732,4 +17735,3199 @@ BEGIN
     HAVING ISNULL(@chkInactive_IsChecked, 0) = 1 OR (@n = 0 AND MIN(C.[intInactive]) = 0) OR (@n > 0 AND MAX(C.[intInactive]) = 0)
     ORDER BY C.[strLevel];
 END
+GO
+
+CREATE TABLE [dbo].[tblTerminalSetup] (
+    [intTerminalId] int NOT NULL,
+    [strTerminalCode] nvarchar(50) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strServerName] nvarchar(500) NULL,
+    [strUserName] nvarchar(500) NULL,
+    [strPassword] nvarchar(500) NULL,
+    CONSTRAINT [PK_tblTerminalSetup] PRIMARY KEY ([intTerminalId])
+)
+GO
+
+CREATE TABLE [dbo].[tblTerminalServerConfiguration] (
+    [ServerName] nvarchar(500) NULL,
+    [Database] nvarchar(500) NULL,
+    [UserName] nvarchar(500) NULL,
+    [Password] nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSSyncStatus] (
+    [strTableName] nvarchar(100) NOT NULL,
+    [strStatus] nvarchar(50) NULL,
+    [strErrorMessage] nvarchar(max) NULL,
+    [dteSyncDate] datetime NULL,
+    CONSTRAINT [PK_tblPOSSyncStatus] PRIMARY KEY ([strTableName])
+)
+GO
+
+CREATE TABLE [dbo].[tblOfflineInvoiceDT] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strInvoiceData] nvarchar(max) NULL,
+    [intSyncStatus] int NULL DEFAULT 0,
+    [strErrorMessage] nvarchar(max) NULL,
+    [dteCreated] datetime NULL
+)
+GO
+
+-- ===================== Documents, tax-code moves, bulk saves (009 General, 001 frmTaxesUpdate, 010 DAL.cs / DALInvImage / DAL.28) =====================
+-- How many documents are stored against a record; @strType narrows to one kind when given.
+CREATE PROCEDURE [dbo].[prGetDocumentCount]
+    @strDocumentNumber nvarchar(100),
+    @strType nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(COUNT(*) AS int) AS [intCount] FROM [dbo].[tblDocuments]
+    WHERE [strDocumentNumber] = @strDocumentNumber AND (ISNULL(@strType, '') = '' OR [strType] = @strType);
+END
+GO
+
+-- Moves one area (@SQOption) of the customers' (@SQModule 1) or vendors' (2) records from one tax
+-- code to the other and returns how many rows changed: 1 master file, 2 open delivery advices /
+-- goods received, 3 open orders, 4 open quotes, 6 contract billing, 8 delivery methods, 9 saved
+-- invoices, 10 saved journals, 12 tax-inclusive price lists. Areas with no tax code on their
+-- lines (5 freehand quotes, 7 withholding tax, 11 saved receipt/payment journals) change nothing.
+CREATE PROCEDURE [dbo].[prTaxCode_Update]
+    @SQModule int,
+    @SQTaxCodeFrom nvarchar(100),
+    @SQTaxCodeTo nvarchar(100),
+    @SQOption int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @n int = 0;
+    IF @SQOption = 1 AND @SQModule = 1
+    BEGIN UPDATE [dbo].[tblCustomers] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom; SET @n = @@ROWCOUNT; END
+    ELSE IF @SQOption = 1
+    BEGIN UPDATE [dbo].[tblVendors] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom; SET @n = @@ROWCOUNT; END
+    ELSE IF @SQOption = 2 AND @SQModule = 2
+    BEGIN
+        UPDATE [dbo].[tblOrderDocPGDT] SET [strTaxCode] = @SQTaxCodeTo
+        WHERE [strTaxCode] = @SQTaxCodeFrom AND [strOrdPGDocID] IN (SELECT [strOrdPGDocID] FROM [dbo].[tblOrderDocPG] WHERE ISNULL([bitCleared], 0) = 0);
+        SET @n = @@ROWCOUNT;
+    END
+    ELSE IF @SQOption = 3 AND @SQModule = 1
+    BEGIN
+        UPDATE [dbo].[tblOrderDocDT] SET [strTaxCode] = @SQTaxCodeTo
+        WHERE [strTaxCode] = @SQTaxCodeFrom AND [strOrdDocID] IN (SELECT [strOrdDocID] FROM [dbo].[tblOrderDoc] WHERE ISNULL([bitCleared], 0) = 0);
+        SET @n = @@ROWCOUNT;
+    END
+    ELSE IF @SQOption = 3
+    BEGIN
+        UPDATE [dbo].[tblOrderDocPDT] SET [strTaxCode] = @SQTaxCodeTo
+        WHERE [strTaxCode] = @SQTaxCodeFrom AND [strOrdPDocID] IN (SELECT [strOrdPDocID] FROM [dbo].[tblOrderDocP] WHERE ISNULL([bitCleared], 0) = 0);
+        SET @n = @@ROWCOUNT;
+    END
+    ELSE IF @SQOption = 4 AND @SQModule = 1
+    BEGIN
+        UPDATE [dbo].[tblOrderDocQDT] SET [strTaxCode] = @SQTaxCodeTo
+        WHERE [strTaxCode] = @SQTaxCodeFrom AND [strOrdDocID] IN (SELECT [strOrdDocID] FROM [dbo].[tblOrderDocQ] WHERE ISNULL([bitCleared], 0) = 0);
+        SET @n = @@ROWCOUNT;
+    END
+    ELSE IF @SQOption = 6 AND @SQModule = 1
+    BEGIN UPDATE [dbo].[tblContractBillDT] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom; SET @n = @@ROWCOUNT; END
+    ELSE IF @SQOption = 8 AND @SQModule = 1
+    BEGIN UPDATE [dbo].[tblDeliveryMethodRatesServices] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom; SET @n = @@ROWCOUNT; END
+    ELSE IF @SQOption = 9 AND @SQModule = 1
+    BEGIN UPDATE [dbo].[tblSalesREDT] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom; SET @n = @@ROWCOUNT; END
+    ELSE IF @SQOption = 10
+    BEGIN UPDATE [dbo].[tblJournalEntryDocREDT] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom AND [intModule] = @SQModule; SET @n = @@ROWCOUNT; END
+    ELSE IF @SQOption = 12 AND @SQModule = 1
+    BEGIN UPDATE [dbo].[tblPriceData] SET [strTaxCode] = @SQTaxCodeTo WHERE [strTaxCode] = @SQTaxCodeFrom AND ISNULL([bitPriceIncl], 0) = 1; SET @n = @@ROWCOUNT; END
+    SELECT @n AS [intRows];
+END
+GO
+
+-- The rows of a bulk account renumbering (clCommonFunctions.GetAccountTable: the Account
+-- properties in their declared order).
+CREATE TYPE [dbo].[tvpTblUpdateNewGLAccountNumber] AS TABLE (
+    [intGLNumber] nvarchar(50) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intAccType] int NULL,
+    [intGroupCode] int NULL,
+    [intAccClass] int NULL,
+    [strOldGLNumber] nvarchar(50) NULL
+)
+GO
+
+-- Renumbers every account of the table from its old number to its new one, with its description,
+-- type, group and class, in the account tables that carry the number (as prAccountNumber_Update).
+CREATE PROCEDURE [dbo].[prAccountNumbers_Update]
+    @tvpTblUpdateNewGLAccountNumber [dbo].[tvpTblUpdateNewGLAccountNumber] READONLY
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblAccounts] SET
+        [strDesc] = ISNULL((SELECT TOP 1 t.[strDesc] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccounts].[intGLNumber]), [strDesc]),
+        [intAccType] = ISNULL((SELECT TOP 1 t.[intAccType] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccounts].[intGLNumber]), [intAccType]),
+        [intGroupCode] = ISNULL((SELECT TOP 1 t.[intGroupCode] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccounts].[intGLNumber]), [intGroupCode]),
+        [intAccClass] = ISNULL((SELECT TOP 1 t.[intAccClass] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccounts].[intGLNumber]), [intAccClass]),
+        [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccounts].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+    UPDATE [dbo].[tblAccountsLY] SET [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccountsLY].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+    UPDATE [dbo].[tblAccountsHist] SET [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccountsHist].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+    UPDATE [dbo].[tblAccountsSec] SET [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccountsSec].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+    UPDATE [dbo].[tblAccountsDept] SET [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAccountsDept].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+    UPDATE [dbo].[tblAcctBudgets] SET [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblAcctBudgets].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+    UPDATE [dbo].[tblJournalEnt] SET [intGLNumber] = (SELECT TOP 1 t.[intGLNumber] FROM @tvpTblUpdateNewGLAccountNumber t WHERE t.[strOldGLNumber] = [tblJournalEnt].[intGLNumber])
+    WHERE [intGLNumber] IN (SELECT [strOldGLNumber] FROM @tvpTblUpdateNewGLAccountNumber WHERE ISNULL([intGLNumber], '') <> '');
+END
+GO
+
+-- The images of a bulk image load (winLoadInventoryImage.GetInvImgTable, in its column order).
+CREATE TYPE [dbo].[tvpTblInvImage] AS TABLE (
+    [imageId] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [imageData] varbinary(max) NULL,
+    [bitDefaultImage] bit NULL
+)
+GO
+
+-- Saves the images: one whose ID the item already has is replaced, the others are added; an
+-- image marked default becomes the item's only default.
+CREATE PROCEDURE [dbo].[prInvImage_Save]
+    @tvpTblInvImage [dbo].[tvpTblInvImage] READONLY
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblInvImg] SET [bitDefaultImage] = 0
+    WHERE [strPartNumber] IN (SELECT [strPartNumber] FROM @tvpTblInvImage WHERE ISNULL([bitDefaultImage], 0) = 1);
+    UPDATE [dbo].[tblInvImg] SET
+        [imgData] = (SELECT TOP 1 t.[imageData] FROM @tvpTblInvImage t WHERE t.[imageId] = [tblInvImg].[Image_ID] AND t.[strPartNumber] = [tblInvImg].[strPartNumber]),
+        [bitDefaultImage] = (SELECT TOP 1 ISNULL(t.[bitDefaultImage], 0) FROM @tvpTblInvImage t WHERE t.[imageId] = [tblInvImg].[Image_ID] AND t.[strPartNumber] = [tblInvImg].[strPartNumber])
+    WHERE EXISTS (SELECT 1 FROM @tvpTblInvImage t WHERE t.[imageId] = [tblInvImg].[Image_ID] AND t.[strPartNumber] = [tblInvImg].[strPartNumber]);
+    INSERT INTO [dbo].[tblInvImg] ([strPartNumber], [imgData], [bitDefaultImage])
+    SELECT t.[strPartNumber], t.[imageData], ISNULL(t.[bitDefaultImage], 0) FROM @tvpTblInvImage t
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblInvImg] i WHERE i.[Image_ID] = t.[imageId] AND i.[strPartNumber] = t.[strPartNumber]);
+END
+GO
+
+-- The documents of a POD import (winPODImportDocument.GetInvImgTable, in its column order).
+CREATE TYPE [dbo].[tvpTblDocuments] AS TABLE (
+    [lngDocumentID] bigint NULL,
+    [strDocumentNumber] nvarchar(100) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [strExtension] nvarchar(100) NULL,
+    [varFile] varbinary(max) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] bigint NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL,
+    [intAttachOn] int NULL
+)
+GO
+
+-- Stores the proofs of delivery of the invoices dated in the period: documents with an ID are
+-- updated, the new ones added to the invoice they name.
+CREATE PROCEDURE [dbo].[prInvImportDoc_Save]
+    @tblDocuments [dbo].[tvpTblDocuments] READONLY,
+    @startDate datetime,
+    @endDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblDocuments] SET
+        [strFileName] = (SELECT TOP 1 t.[strFileName] FROM @tblDocuments t WHERE t.[lngDocumentID] = [tblDocuments].[lngDocumentID]),
+        [strDescription] = (SELECT TOP 1 t.[strDescription] FROM @tblDocuments t WHERE t.[lngDocumentID] = [tblDocuments].[lngDocumentID]),
+        [strExtension] = (SELECT TOP 1 t.[strExtension] FROM @tblDocuments t WHERE t.[lngDocumentID] = [tblDocuments].[lngDocumentID]),
+        [varFile] = (SELECT TOP 1 t.[varFile] FROM @tblDocuments t WHERE t.[lngDocumentID] = [tblDocuments].[lngDocumentID]),
+        [dteModified] = (SELECT TOP 1 t.[dteModified] FROM @tblDocuments t WHERE t.[lngDocumentID] = [tblDocuments].[lngDocumentID]),
+        [intSize] = (SELECT TOP 1 t.[intSize] FROM @tblDocuments t WHERE t.[lngDocumentID] = [tblDocuments].[lngDocumentID])
+    WHERE [lngDocumentID] IN (SELECT [lngDocumentID] FROM @tblDocuments WHERE ISNULL([lngDocumentID], 0) > 0);
+    INSERT INTO [dbo].[tblDocuments] ([strDocumentNumber], [strFileName], [strDescription], [strExtension], [varFile], [dteModified], [strType], [intSize], [strUserName], [bitEnc], [intAttachOn])
+    SELECT t.[strDocumentNumber], t.[strFileName], t.[strDescription], t.[strExtension], t.[varFile], t.[dteModified], t.[strType], t.[intSize], t.[strUserName], ISNULL(t.[bitEnc], 0), ISNULL(t.[intAttachOn], 0)
+    FROM @tblDocuments t
+    WHERE ISNULL(t.[lngDocumentID], 0) = 0
+      AND EXISTS (SELECT 1 FROM [dbo].[tblInvoiceDoc] i WHERE i.[strInvDocID] = t.[strDocumentNumber] AND i.[dteJournalDate] >= @startDate AND i.[dteJournalDate] < DATEADD(day, 1, @endDate));
+END
+GO
+
+-- clCustomerTradingTimes' procedures on tblCustomerTradingTimes (the control panel tables below).
+CREATE PROCEDURE [dbo].[spAddCustomerTradingTimes]
+    @SQstrCustName nvarchar(255),
+    @SQstrDay nvarchar(50),
+    @SQdteFromTime datetime,
+    @SQdteToTime datetime,
+    @SQstrEnqType nvarchar(50),
+    @SQbitEnabled bit
+AS
+BEGIN
+    INSERT INTO [dbo].[tblCustomerTradingTimes] ([strCustName], [strDay], [dteFromTime], [dteToTime], [strEnqType], [bitEnabled])
+    VALUES (@SQstrCustName, @SQstrDay, @SQdteFromTime, @SQdteToTime, @SQstrEnqType, @SQbitEnabled);
+END
+GO
+
+CREATE PROCEDURE [dbo].[spFindCustomerTradingTimes]
+    @SQstrCustName nvarchar(255)
+AS
+BEGIN
+    SELECT [lngId] AS [lngCustEnqId], [strCustName], [strDay], [dteFromTime], [dteToTime], [strEnqType], [bitEnabled]
+    FROM [dbo].[tblCustomerTradingTimes] WHERE [strCustName] = @SQstrCustName ORDER BY [lngId];
+END
+GO
+
+CREATE PROCEDURE [dbo].[spDeleteCustomerTradingTimesByCustomer]
+    @SQstrCustName nvarchar(255)
+AS
+BEGIN
+    DELETE FROM [dbo].[tblCustomerTradingTimes] WHERE [strCustName] = @SQstrCustName;
+END
+GO
+
+-- The days a customer is enabled for one enquiry type.
+CREATE PROCEDURE [dbo].[spCustomerTradingTimes_Search]
+    @SQstrCustName nvarchar(255),
+    @SQstrEnqType nvarchar(50)
+AS
+BEGIN
+    SELECT [lngId] AS [lngCustEnqId], [strCustName], [strDay], [dteFromTime], [dteToTime], [strEnqType], [bitEnabled]
+    FROM [dbo].[tblCustomerTradingTimes] WHERE [strCustName] = @SQstrCustName AND [strEnqType] = @SQstrEnqType AND [bitEnabled] = 1 ORDER BY [lngId];
+END
+GO
+
+-- ===================== Customer dashboards, invoices and PODs, post-dated cheques, inventory ageing (010 DAL.28) =====================
+-- The customers a dashboard covers: all, one customer, or one category; outside BP tools mode a
+-- user sees only the categories granted to him (tblCustomerCatSec) or open to all.
+CREATE PROCEDURE [dbo].[prGetCustomerData]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(255) = NULL,
+    @BPToolsMode bit = 0,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[strCustName], c.[strCustDesc], c.[strCustCategory], c.[strContact], c.[strPhone], c.[strCellPhone], c.[strEmail], c.[strCity],
+        CAST(ISNULL(c.[decBalDue], 0) AS decimal(19,4)) AS [decBalDue], CAST(ISNULL(c.[decCreditLimit], 0) AS decimal(19,4)) AS [decCreditLimit],
+        CAST(ISNULL(c.[decYTDPurch], 0) AS decimal(19,4)) AS [decYTDPurch], CAST(ISNULL(c.[decOpenOrders], 0) AS decimal(19,4)) AS [decOpenOrders]
+    FROM [dbo].[tblCustomers] c
+    WHERE (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+      AND (@BPToolsMode = 1
+           OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = c.[strCustCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = c.[strCustCategory] AND s.[strUserName] = @SQUserName))
+    ORDER BY c.[strCustName];
+END
+GO
+
+-- Sales (invoice totals before tax) of each selected customer in the period and in the period
+-- it is compared with.
+CREATE PROCEDURE [dbo].[prGetSalesComparisonData]
+    @IsAllCustomerCategory bit = 1,
+    @IsAllCustomer bit = 1,
+    @CustName nvarchar(255) = NULL,
+    @CustCategory nvarchar(255) = NULL,
+    @StartDate datetime,
+    @EndDate datetime,
+    @SinceStartDate datetime,
+    @SinceEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT c.[strCustName], c.[strCustDesc], c.[strCustCategory],
+        CAST(ISNULL((SELECT SUM(i.[decSubTotal]) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strCustName] = c.[strCustName] AND i.[dteJournalDate] >= @StartDate AND i.[dteJournalDate] < DATEADD(day, 1, @EndDate)), 0) AS decimal(19,4)) AS [decSales],
+        CAST(ISNULL((SELECT SUM(i.[decSubTotal]) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strCustName] = c.[strCustName] AND i.[dteJournalDate] >= @SinceStartDate AND i.[dteJournalDate] < DATEADD(day, 1, @SinceEndDate)), 0) AS decimal(19,4)) AS [decSalesSince]
+    FROM [dbo].[tblCustomers] c
+    WHERE (ISNULL(@IsAllCustomer, 1) = 1 OR c.[strCustName] = @CustName)
+      AND (ISNULL(@IsAllCustomerCategory, 1) = 1 OR c.[strCustCategory] = @CustCategory)
+    ORDER BY c.[strCustName];
+END
+GO
+
+-- A customer's sales by month (invoices, before and after tax).
+CREATE PROCEDURE [dbo].[prGetCustomerSales]
+    @SQstrCustomer nvarchar(255)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT YEAR(i.[dteJournalDate]) AS [intYear], MONTH(i.[dteJournalDate]) AS [intMonth], CAST(COUNT(*) AS int) AS [intInvoices],
+        CAST(SUM(ISNULL(i.[decSubTotal], 0)) AS decimal(19,4)) AS [decSubTotal], CAST(SUM(ISNULL(i.[decTotal], 0)) AS decimal(19,4)) AS [decTotal]
+    FROM [dbo].[tblInvoiceDoc] i
+    WHERE i.[strCustName] = @SQstrCustomer
+    GROUP BY YEAR(i.[dteJournalDate]), MONTH(i.[dteJournalDate])
+    ORDER BY YEAR(i.[dteJournalDate]), MONTH(i.[dteJournalDate]);
+END
+GO
+
+-- Customers' post-dated cheques: deposited, not deposited or both, in the cheque-date range
+-- unless all dates are asked for, of one customer or all.
+CREATE PROCEDURE [dbo].[SPRptCustPostDatedCheques]
+    @optDeposited_IsChecked bit = 0,
+    @optUnDeposited_IsChecked bit = 0,
+    @optBoth_IsChecked bit = 1,
+    @chkAllDateRange_IsChecked bit = 1,
+    @SQStart datetime = NULL,
+    @SQEnd datetime = NULL,
+    @SQCustName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT p.[lngID], p.[strCustName], c.[strCustDesc], p.[dteChequeDate], p.[strChequeNumber], CAST(ISNULL(p.[decAmount], 0) AS decimal(19,4)) AS [decAmount],
+        p.[dteDepositDate], CAST(ISNULL(p.[bitIsDeposited], 0) AS bit) AS [bitIsDeposited]
+    FROM [dbo].[tblCustPostDatedCheque] p
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = p.[strCustName]
+    WHERE (ISNULL(@optBoth_IsChecked, 0) = 1
+           OR (ISNULL(@optDeposited_IsChecked, 0) = 1 AND ISNULL(p.[bitIsDeposited], 0) = 1)
+           OR (ISNULL(@optUnDeposited_IsChecked, 0) = 1 AND ISNULL(p.[bitIsDeposited], 0) = 0))
+      AND (ISNULL(@chkAllDateRange_IsChecked, 0) = 1 OR (p.[dteChequeDate] >= @SQStart AND p.[dteChequeDate] < DATEADD(day, 1, @SQEnd)))
+      AND (ISNULL(@SQCustName, '') = '' OR p.[strCustName] = @SQCustName)
+    ORDER BY p.[dteChequeDate], p.[strCustName];
+END
+GO
+
+-- Every invoice with its header fields as InvoiceDoc reads them (amounts never null).
+CREATE PROCEDURE [dbo].[prInvoiceDoc_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT i.[strInvDocID], i.[lngInvTrackID], i.[lngJourID], i.[dteSystemDate], i.[dteJournalDate], ISNULL(i.[dteRequired], ISNULL(i.[dteJournalDate], i.[dteSystemDate])) AS [dteRequired],
+        i.[strUserName], i.[strCustName], c.[strCustDesc], i.[strSoldTo], i.[strShipTo], i.[strReference],
+        CAST(ISNULL(i.[decSubTotal], 0) AS decimal(19,4)) AS [decSubTotal], CAST(ISNULL(i.[decVAT], 0) AS decimal(19,4)) AS [decVAT], CAST(ISNULL(i.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
+        CAST(ISNULL(i.[bitFromSO], 0) AS bit) AS [bitFromSO], i.[strOrdDocID], CAST(ISNULL(i.[bitHistoryTrans], 0) AS bit) AS [bitHistoryTrans], i.[strNotes],
+        CAST(ISNULL(i.[bitPrinted], 0) AS bit) AS [bitPrinted], CAST(ISNULL(i.[bitEmailed], 0) AS bit) AS [bitEmailed], i.[intPaidBy], i.[intAccount], i.[strSalesName], i.[strAddInfo],
+        CAST(ISNULL(i.[bitReserved], 0) AS bit) AS [bitReserved], i.[strCurrency], CAST(ISNULL(i.[bitIsForeign], 0) AS bit) AS [bitIsForeign],
+        CAST(ISNULL(i.[decSubTotalF], 0) AS decimal(19,4)) AS [decSubTotalF], CAST(ISNULL(i.[decVATF], 0) AS decimal(19,4)) AS [decVATF], CAST(ISNULL(i.[decTotalF], 0) AS decimal(19,4)) AS [decTotalF],
+        CAST(ISNULL(i.[decExchange], 1) AS decimal(19,4)) AS [decExchange], i.[strTerm], i.[intDept],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strField7], i.[strField8], i.[strField9], i.[strField10], i.[strField11], i.[strField12],
+        i.[strSubFormated], i.[strVATFormatted], i.[strTotFormatted], i.[dteField13], i.[dteField14],
+        CAST(ISNULL(i.[decDiscPerc], 0) AS decimal(19,4)) AS [decDiscPerc], CAST(ISNULL(i.[decDiscAmt], 0) AS decimal(19,4)) AS [decDiscAmt], CAST(ISNULL(i.[decDiscAmtF], 0) AS decimal(19,4)) AS [decDiscAmtF],
+        i.[strDiscFormatted], i.[strOrdFQDocID], i.[strStatusTypeCode], i.[strCNReasonCode], CAST(ISNULL(i.[bitBookmark], 0) AS bit) AS [bitBookmark],
+        i.[dteSystemDate] AS [dteSystemDateTime], i.[strPaidBy], i.[intSentDoc], i.[strVat] AS [strVAT], i.[strDelMethodCode],
+        CAST(ISNULL(i.[decTotalWeight], 0) AS decimal(19,4)) AS [decTotalWeight], CAST(ISNULL(i.[decTotalVolWeight], 0) AS decimal(19,4)) AS [decTotalVolWeight],
+        CAST(ISNULL(i.[decDeliveryCost], 0) AS decimal(19,4)) AS [decDeliveryCost], CAST(ISNULL(i.[decDeliveryCostF], 0) AS decimal(19,4)) AS [decDeliveryCostF],
+        i.[strDeliveryCostFormatted], CAST(ISNULL(i.[bitShipmentsAuditTrail], 0) AS bit) AS [bitShipmentsAuditTrail], CAST(NULL AS int) AS [intRevisionNumber],
+        CAST(NULL AS nvarchar(100)) AS [strStoreNumber], CAST(NULL AS nvarchar(100)) AS [strEDI], CAST(ISNULL(i.[bitNoPODRequired], 0) AS bit) AS [bitNoPODRequired],
+        CAST(NULL AS nvarchar(100)) AS [strDeliveryAdvice]
+    FROM [dbo].[tblInvoiceDoc] i
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    ORDER BY i.[strInvDocID];
+END
+GO
+
+-- The invoices of the period that need a proof of delivery (not marked as needing none), of the
+-- customers the user may see, with their header fields as prInvoiceDoc_SelectAll returns them.
+CREATE PROCEDURE [dbo].[prPODs_SelectAll]
+    @StartDate datetime,
+    @EndDate datetime,
+    @UserName nvarchar(255) = NULL,
+    @BPToolsMode bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #inv ([strInvDocID] nvarchar(100));
+    INSERT INTO #inv SELECT i.[strInvDocID] FROM [dbo].[tblInvoiceDoc] i LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    WHERE i.[dteJournalDate] >= @StartDate AND i.[dteJournalDate] < DATEADD(day, 1, @EndDate) AND ISNULL(i.[bitNoPODRequired], 0) = 0
+      AND (@BPToolsMode = 1
+           OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = c.[strCustCategory])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = c.[strCustCategory] AND s.[strUserName] = @UserName));
+    SELECT i.[strInvDocID], i.[lngInvTrackID], i.[lngJourID], i.[dteSystemDate], i.[dteJournalDate], ISNULL(i.[dteRequired], ISNULL(i.[dteJournalDate], i.[dteSystemDate])) AS [dteRequired],
+        i.[strUserName], i.[strCustName], c.[strCustDesc], i.[strSoldTo], i.[strShipTo], i.[strReference],
+        CAST(ISNULL(i.[decSubTotal], 0) AS decimal(19,4)) AS [decSubTotal], CAST(ISNULL(i.[decVAT], 0) AS decimal(19,4)) AS [decVAT], CAST(ISNULL(i.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
+        CAST(ISNULL(i.[bitFromSO], 0) AS bit) AS [bitFromSO], i.[strOrdDocID], CAST(ISNULL(i.[bitHistoryTrans], 0) AS bit) AS [bitHistoryTrans], i.[strNotes],
+        CAST(ISNULL(i.[bitPrinted], 0) AS bit) AS [bitPrinted], CAST(ISNULL(i.[bitEmailed], 0) AS bit) AS [bitEmailed], i.[intPaidBy], i.[intAccount], i.[strSalesName], i.[strAddInfo],
+        CAST(ISNULL(i.[bitReserved], 0) AS bit) AS [bitReserved], i.[strCurrency], CAST(ISNULL(i.[bitIsForeign], 0) AS bit) AS [bitIsForeign],
+        CAST(ISNULL(i.[decSubTotalF], 0) AS decimal(19,4)) AS [decSubTotalF], CAST(ISNULL(i.[decVATF], 0) AS decimal(19,4)) AS [decVATF], CAST(ISNULL(i.[decTotalF], 0) AS decimal(19,4)) AS [decTotalF],
+        CAST(ISNULL(i.[decExchange], 1) AS decimal(19,4)) AS [decExchange], i.[strTerm], i.[intDept],
+        i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strField7], i.[strField8], i.[strField9], i.[strField10], i.[strField11], i.[strField12],
+        i.[strSubFormated], i.[strVATFormatted], i.[strTotFormatted], i.[dteField13], i.[dteField14],
+        CAST(ISNULL(i.[decDiscPerc], 0) AS decimal(19,4)) AS [decDiscPerc], CAST(ISNULL(i.[decDiscAmt], 0) AS decimal(19,4)) AS [decDiscAmt], CAST(ISNULL(i.[decDiscAmtF], 0) AS decimal(19,4)) AS [decDiscAmtF],
+        i.[strDiscFormatted], i.[strOrdFQDocID], i.[strStatusTypeCode], i.[strCNReasonCode], CAST(ISNULL(i.[bitBookmark], 0) AS bit) AS [bitBookmark],
+        i.[dteSystemDate] AS [dteSystemDateTime], i.[strPaidBy], i.[intSentDoc], i.[strVat] AS [strVAT], i.[strDelMethodCode],
+        CAST(ISNULL(i.[decTotalWeight], 0) AS decimal(19,4)) AS [decTotalWeight], CAST(ISNULL(i.[decTotalVolWeight], 0) AS decimal(19,4)) AS [decTotalVolWeight],
+        CAST(ISNULL(i.[decDeliveryCost], 0) AS decimal(19,4)) AS [decDeliveryCost], CAST(ISNULL(i.[decDeliveryCostF], 0) AS decimal(19,4)) AS [decDeliveryCostF],
+        i.[strDeliveryCostFormatted], CAST(ISNULL(i.[bitShipmentsAuditTrail], 0) AS bit) AS [bitShipmentsAuditTrail], CAST(NULL AS int) AS [intRevisionNumber],
+        CAST(NULL AS nvarchar(100)) AS [strStoreNumber], CAST(NULL AS nvarchar(100)) AS [strEDI], CAST(ISNULL(i.[bitNoPODRequired], 0) AS bit) AS [bitNoPODRequired],
+        CAST(NULL AS nvarchar(100)) AS [strDeliveryAdvice]
+    FROM [dbo].[tblInvoiceDoc] i
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    WHERE i.[strInvDocID] IN (SELECT [strInvDocID] FROM #inv)
+    ORDER BY i.[dteJournalDate], i.[strInvDocID];
+END
+GO
+
+-- Proof-of-delivery management: the invoices of the period (of one customer or all) with how many
+-- POD documents each has; @SQOptionIndex 0 all, 1 those with a POD, 2 those still without one.
+CREATE PROCEDURE [dbo].[SPRptPODManagement]
+    @SQCustName nvarchar(255) = NULL,
+    @SQOptionIndex int = 0,
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT i.[strInvDocID], i.[dteJournalDate], i.[strCustName], c.[strCustDesc], i.[strReference], CAST(ISNULL(i.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
+        CAST((SELECT COUNT(*) FROM [dbo].[tblDocuments] d WHERE d.[strDocumentNumber] = i.[strInvDocID]) AS int) AS [intPODs]
+    FROM [dbo].[tblInvoiceDoc] i
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    WHERE i.[dteJournalDate] >= @SQStartDate AND i.[dteJournalDate] < DATEADD(day, 1, @SQFinishDate) AND ISNULL(i.[bitNoPODRequired], 0) = 0
+      AND (ISNULL(@SQCustName, '') = '' OR i.[strCustName] = @SQCustName)
+      AND (ISNULL(@SQOptionIndex, 0) = 0
+           OR (@SQOptionIndex = 1 AND EXISTS (SELECT 1 FROM [dbo].[tblDocuments] d WHERE d.[strDocumentNumber] = i.[strInvDocID]))
+           OR (@SQOptionIndex = 2 AND NOT EXISTS (SELECT 1 FROM [dbo].[tblDocuments] d WHERE d.[strDocumentNumber] = i.[strInvDocID])))
+    ORDER BY i.[dteJournalDate], i.[strInvDocID];
+END
+GO
+
+-- Inventory ageing as at a date: each item's quantity and value on hand at the chosen locations
+-- (@SQstrLocNameList, a comma list; all with @bitAll) put in the age band of its last receipt
+-- (days before the as-at date): current up to @intPeriod1, then the periods 1 to 4. Inactive items
+-- only with @bitOptInactive; outside BP tools mode only the locations the user is granted.
+CREATE PROCEDURE [dbo].[prGetRptInvAged]
+    @SQUserName nvarchar(255) = NULL,
+    @SQstrLocNameList nvarchar(max) = NULL,
+    @bitOptInactive bit = 0,
+    @SQAsAt datetime,
+    @bitblnBPToolsMode bit = 0,
+    @bitAll bit = 1,
+    @bitChkUseCalAge bit = 0,
+    @bitOptCurrent bit = 1,
+    @intPeriod1 int = 30,
+    @intPeriod2 int = 60,
+    @intPeriod3 int = 90,
+    @intPeriod4 int = 120
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #q ([strPartNumber] nvarchar(100), [decQty] decimal(19,4), [decValue] decimal(19,4), [dteLast] datetime);
+    INSERT INTO #q
+    SELECT d.[strPartNumber], SUM(ISNULL(d.[decQtyIn], 0) - ISNULL(d.[decQtyOut], 0)), SUM(ISNULL(d.[decValueIn], 0) - ISNULL(d.[decValueOut], 0)),
+        MAX(CASE WHEN ISNULL(d.[decQtyIn], 0) > 0 THEN t.[dteJournalDate] END)
+    FROM [dbo].[tblInvTrackingDT] d
+    INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+    WHERE t.[dteJournalDate] < DATEADD(day, 1, @SQAsAt)
+      AND (ISNULL(@bitAll, 0) = 1 OR d.[strLocName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQstrLocNameList, ''), '''', ''), ',')))
+      AND (@bitblnBPToolsMode = 1 OR NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocSec] s WHERE s.[strLocName] = d.[strLocName])
+           OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocSec] s WHERE s.[strLocName] = d.[strLocName] AND s.[strUserName] = @SQUserName))
+    GROUP BY d.[strPartNumber];
+    SELECT q.[strPartNumber], i.[strDesc], i.[strCategory], CAST(q.[decQty] AS decimal(19,4)) AS [decOnHand], CAST(q.[decValue] AS decimal(19,4)) AS [decValue], q.[dteLast] AS [dteLastPurchase],
+        CAST(CASE WHEN DATEDIFF(day, ISNULL(q.[dteLast], @SQAsAt), @SQAsAt) < @intPeriod1 THEN q.[decValue] ELSE 0 END AS decimal(19,4)) AS [decCurrent],
+        CAST(CASE WHEN DATEDIFF(day, q.[dteLast], @SQAsAt) >= @intPeriod1 AND DATEDIFF(day, q.[dteLast], @SQAsAt) < @intPeriod2 THEN q.[decValue] ELSE 0 END AS decimal(19,4)) AS [decPeriod1],
+        CAST(CASE WHEN DATEDIFF(day, q.[dteLast], @SQAsAt) >= @intPeriod2 AND DATEDIFF(day, q.[dteLast], @SQAsAt) < @intPeriod3 THEN q.[decValue] ELSE 0 END AS decimal(19,4)) AS [decPeriod2],
+        CAST(CASE WHEN DATEDIFF(day, q.[dteLast], @SQAsAt) >= @intPeriod3 AND DATEDIFF(day, q.[dteLast], @SQAsAt) < @intPeriod4 THEN q.[decValue] ELSE 0 END AS decimal(19,4)) AS [decPeriod3],
+        CAST(CASE WHEN DATEDIFF(day, q.[dteLast], @SQAsAt) >= @intPeriod4 THEN q.[decValue] ELSE 0 END AS decimal(19,4)) AS [decPeriod4]
+    FROM #q q
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = q.[strPartNumber]
+    WHERE q.[decQty] <> 0 AND (ISNULL(@bitOptInactive, 0) = 1 OR ISNULL(i.[bitInactive], 0) = 0)
+    ORDER BY q.[strPartNumber];
+END
+GO
+
+CREATE TABLE [dbo].[tblProfileMenu] (
+    [intProfileID] int NOT NULL,
+    [strScreenName] nvarchar(100) NULL,
+    [strScreenDescription] nvarchar(255) NULL,
+    [intScreenGridCol] int NULL,
+    [intScreenGridRow] int NULL,
+    [bitIsShortcutsbar] bit NULL DEFAULT 0,
+    [intFontSize] int NULL,
+    [strFontFamily] nvarchar(100) NULL,
+    [strFontColor] nvarchar(50) NULL,
+    [bitIsDefault] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblProfileMenu] PRIMARY KEY ([intProfileID])
+)
+GO
+
+CREATE TABLE [dbo].[tblProfileMenuItems] (
+    [intProfileID] int NOT NULL,
+    [intLineNo] int NOT NULL,
+    [strItemID] nvarchar(100) NULL,
+    [bitIsButtonType] bit NULL DEFAULT 0,
+    [strButtonType] nvarchar(100) NULL,
+    [intLinkProfileID] int NULL,
+    [strItemBackground] nvarchar(50) NULL,
+    [bitIsImageVisible] bit NULL DEFAULT 0,
+    [strItemShape] nvarchar(50) NULL,
+    [intItemCol] int NULL,
+    [intItemRow] int NULL,
+    [intItemColSpan] int NULL,
+    [intItemRowSpan] int NULL,
+    [strItemDescription] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblProfileMenuItems] PRIMARY KEY ([intProfileID], [intLineNo])
+)
+GO
+
+CREATE TABLE [dbo].[tblProfileMenuImgs] (
+    [intImageID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [intProfileID] int NOT NULL,
+    [imgData] varbinary(max) NULL,
+    [bitDefaultImage] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDrsGroup] (
+    [strDrawerGroup] nvarchar(100) NOT NULL,
+    [strDescription] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblPOSDrsGroup] PRIMARY KEY ([strDrawerGroup])
+)
+GO
+
+CREATE TABLE [dbo].[tblPOSDrsGroupSec] (
+    [strDrawerGroup] nvarchar(100) NOT NULL,
+    [strUserName] nvarchar(100) NOT NULL,
+    CONSTRAINT [PK_tblPOSDrsGroupSec] PRIMARY KEY ([strDrawerGroup], [strUserName])
+)
+GO
+
+-- Columns the POS drawer screens keep (not in the tables' CREATE above; a new company gets them here)
+ALTER TABLE [dbo].[tblPOSDrs] ADD [intProfileMenuId] int NULL, [intShortcutbarId] int NULL
+GO
+
+ALTER TABLE [dbo].[tblPOSDr] ADD [strDrawerGroup] nvarchar(100) NULL
+GO
+
+-- ===================== Bulk label printing (010 DAL.17, 001 ucBatchLabelPrinting) =====================
+-- The items to print labels for, a page at a time: active items of the category, sub-category,
+-- location and bin chosen ("<<ALL ...>>" for all) whose number, description or bar code holds the
+-- search text. The label count is the quantity on hand (at the location, or in all) with
+-- @SQApply, else 1; @SQShowOnHandQtyOnly keeps only items with stock. The price is the item's
+-- price on the price list and period given (@SQWithPrice), its promotional price when one runs on
+-- the session date; with a price list only items whose price changed on or after @SQPriceSince are
+-- listed, with the date of that change. intRowCount is the number of rows on all pages.
+CREATE PROCEDURE [dbo].[prGetBulkLabelPrintingItems]
+    @SQDate datetime = NULL,
+    @SQApply bit = 0,
+    @SQCategory nvarchar(255) = NULL,
+    @SQSubCategory nvarchar(255) = NULL,
+    @SQLocation nvarchar(255) = NULL,
+    @SQSearch nvarchar(255) = NULL,
+    @SQWithPrice bit = 0,
+    @SQPricelist nvarchar(255) = NULL,
+    @SQuidPriceBasedID nvarchar(100) = NULL,
+    @SQPriceSince datetime = NULL,
+    @SQShowPrices bit = 0,
+    @SQShowOnHandQtyOnly bit = 0,
+    @SQBinCode nvarchar(100) = NULL,
+    @PageSize int = 25,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @allLoc bit = CASE WHEN ISNULL(@SQLocation, '') = '' OR @SQLocation LIKE '<<ALL%' THEN 1 ELSE 0 END;
+    DECLARE @allBin bit = CASE WHEN ISNULL(@SQBinCode, '') = '' OR @SQBinCode LIKE '<<ALL%' THEN 1 ELSE 0 END;
+    CREATE TABLE #t ([strPartNumber] nvarchar(100), [strDesc] nvarchar(255), [strCategory] nvarchar(255), [strSubCategory] nvarchar(255), [strInvSerialType] nvarchar(100),
+        [decSumOnHand] decimal(19,4), [decSelling] decimal(19,4), [dteUpdatedDate] datetime, [decPriceFrom] decimal(19,4), [decPriceTo] decimal(19,4));
+    INSERT INTO #t
+    SELECT i.[strPartNumber], i.[strDesc], i.[strCategory], i.[strSubCategory], i.[strInvSerialType],
+        CASE WHEN @allLoc = 1 THEN ISNULL(i.[decSumOnHand], 0)
+             WHEN @allBin = 1 THEN ISNULL((SELECT SUM(e.[decOnHand]) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber] AND e.[strLocName] = @SQLocation), 0)
+             ELSE ISNULL((SELECT SUM(b.[decOnHand]) FROM [dbo].[tblInvExtBin] b INNER JOIN [dbo].[tblInvLocBin] l ON l.[lngId] = b.[lngBinId]
+                          WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strLocName] = @SQLocation AND l.[strBinCode] = @SQBinCode), 0) END,
+        0, i.[dteLastUpdated], NULL, NULL
+    FROM [dbo].[tblInv] i
+    WHERE ISNULL(i.[bitInactive], 0) = 0
+      AND (ISNULL(@SQCategory, '') = '' OR @SQCategory LIKE '<<ALL%' OR i.[strCategory] = @SQCategory)
+      AND (ISNULL(@SQSubCategory, '') = '' OR @SQSubCategory LIKE '<<ALL%' OR i.[strSubCategory] = @SQSubCategory)
+      AND (ISNULL(@SQSearch, '') = '' OR i.[strPartNumber] LIKE '%' + @SQSearch + '%' OR i.[strDesc] LIKE '%' + @SQSearch + '%' OR i.[strBarCode] LIKE '%' + @SQSearch + '%')
+      AND (@allLoc = 1 OR EXISTS (SELECT 1 FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber] AND e.[strLocName] = @SQLocation))
+      AND (@allLoc = 1 OR @allBin = 1 OR EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] b INNER JOIN [dbo].[tblInvLocBin] l ON l.[lngId] = b.[lngBinId]
+                                                WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strLocName] = @SQLocation AND l.[strBinCode] = @SQBinCode));
+    IF ISNULL(@SQWithPrice, 0) = 1
+    BEGIN
+        UPDATE #t SET [decSelling] = ISNULL((SELECT TOP 1 CASE WHEN ISNULL(p.[bitPromotionalPricing], 0) = 1 AND @SQDate >= p.[dtePromotionalStartDate] AND @SQDate <= p.[dtePromotionalEndDate]
+                                                          THEN p.[decPromotionalPrice] ELSE p.[decSelling] END
+                                           FROM [dbo].[tblInvPrice] p WHERE p.[strPartNumber] = #t.[strPartNumber] AND p.[strPricelist] = @SQPricelist
+                                             AND CAST(p.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID), 0),
+            [dteUpdatedDate] = (SELECT MAX(k.[dteUpdatedDate]) FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                  AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID);
+        UPDATE #t SET
+            [decPriceFrom] = (SELECT TOP 1 k.[decPriceFrom] FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID ORDER BY k.[dteUpdatedDate] DESC),
+            [decPriceTo] = (SELECT TOP 1 k.[decPriceTo] FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID ORDER BY k.[dteUpdatedDate] DESC);
+        DELETE FROM #t WHERE [dteUpdatedDate] IS NULL OR (@SQPriceSince IS NOT NULL AND [dteUpdatedDate] < @SQPriceSince);
+    END
+    IF ISNULL(@SQShowOnHandQtyOnly, 0) = 1 DELETE FROM #t WHERE [decSumOnHand] <= 0;
+    DECLARE @rows int = (SELECT COUNT(*) FROM #t);
+    SELECT [bitSelect], [strPartNumber], [strDesc], [strCategory], [strSubCategory], [decSelling], [decSumOnHand], [intAmount], [dteUpdatedDate], [intRowCount]
+    FROM (SELECT 0 AS [bitSelect], [strPartNumber], [strDesc], [strCategory], [strSubCategory], CAST([decSelling] AS decimal(19,4)) AS [decSelling],
+              CAST([decSumOnHand] AS decimal(19,4)) AS [decSumOnHand], CASE WHEN ISNULL(@SQApply, 0) = 1 THEN CAST([decSumOnHand] AS int) ELSE 1 END AS [intAmount],
+              [dteUpdatedDate], @rows AS [intRowCount], ROW_NUMBER() OVER (ORDER BY [strPartNumber]) AS [RowNum]
+          FROM #t) g
+    WHERE g.[RowNum] > (@PageNum - 1) * @PageSize AND g.[RowNum] <= @PageNum * @PageSize
+    ORDER BY g.[RowNum];
+END
+GO
+
+-- The serial and lot numbers in stock of the items prGetBulkLabelPrintingItems would list, one
+-- label row each (the serial's quantity with @SQApply), a page at a time.
+CREATE PROCEDURE [dbo].[prGetBulkLabelPrintingSerial]
+    @SQDate datetime = NULL,
+    @SQApply bit = 0,
+    @SQCategory nvarchar(255) = NULL,
+    @SQSubCategory nvarchar(255) = NULL,
+    @SQLocation nvarchar(255) = NULL,
+    @SQSearch nvarchar(255) = NULL,
+    @SQWithPrice bit = 0,
+    @SQPricelist nvarchar(255) = NULL,
+    @SQuidPriceBasedID nvarchar(100) = NULL,
+    @SQPriceSince datetime = NULL,
+    @SQShowPrices bit = 0,
+    @SQShowOnHandQtyOnly bit = 0,
+    @SQBinCode nvarchar(100) = NULL,
+    @PageSize int = 25,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @allLoc bit = CASE WHEN ISNULL(@SQLocation, '') = '' OR @SQLocation LIKE '<<ALL%' THEN 1 ELSE 0 END;
+    DECLARE @allBin bit = CASE WHEN ISNULL(@SQBinCode, '') = '' OR @SQBinCode LIKE '<<ALL%' THEN 1 ELSE 0 END;
+    CREATE TABLE #t ([strPartNumber] nvarchar(100), [strDesc] nvarchar(255), [strCategory] nvarchar(255), [strSubCategory] nvarchar(255), [strInvSerialType] nvarchar(100),
+        [decSumOnHand] decimal(19,4), [decSelling] decimal(19,4), [dteUpdatedDate] datetime, [decPriceFrom] decimal(19,4), [decPriceTo] decimal(19,4));
+    INSERT INTO #t
+    SELECT i.[strPartNumber], i.[strDesc], i.[strCategory], i.[strSubCategory], i.[strInvSerialType],
+        CASE WHEN @allLoc = 1 THEN ISNULL(i.[decSumOnHand], 0)
+             WHEN @allBin = 1 THEN ISNULL((SELECT SUM(e.[decOnHand]) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber] AND e.[strLocName] = @SQLocation), 0)
+             ELSE ISNULL((SELECT SUM(b.[decOnHand]) FROM [dbo].[tblInvExtBin] b INNER JOIN [dbo].[tblInvLocBin] l ON l.[lngId] = b.[lngBinId]
+                          WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strLocName] = @SQLocation AND l.[strBinCode] = @SQBinCode), 0) END,
+        0, i.[dteLastUpdated], NULL, NULL
+    FROM [dbo].[tblInv] i
+    WHERE ISNULL(i.[bitInactive], 0) = 0
+      AND (ISNULL(@SQCategory, '') = '' OR @SQCategory LIKE '<<ALL%' OR i.[strCategory] = @SQCategory)
+      AND (ISNULL(@SQSubCategory, '') = '' OR @SQSubCategory LIKE '<<ALL%' OR i.[strSubCategory] = @SQSubCategory)
+      AND (ISNULL(@SQSearch, '') = '' OR i.[strPartNumber] LIKE '%' + @SQSearch + '%' OR i.[strDesc] LIKE '%' + @SQSearch + '%' OR i.[strBarCode] LIKE '%' + @SQSearch + '%')
+      AND (@allLoc = 1 OR EXISTS (SELECT 1 FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber] AND e.[strLocName] = @SQLocation))
+      AND (@allLoc = 1 OR @allBin = 1 OR EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] b INNER JOIN [dbo].[tblInvLocBin] l ON l.[lngId] = b.[lngBinId]
+                                                WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strLocName] = @SQLocation AND l.[strBinCode] = @SQBinCode));
+    IF ISNULL(@SQWithPrice, 0) = 1
+    BEGIN
+        UPDATE #t SET [decSelling] = ISNULL((SELECT TOP 1 CASE WHEN ISNULL(p.[bitPromotionalPricing], 0) = 1 AND @SQDate >= p.[dtePromotionalStartDate] AND @SQDate <= p.[dtePromotionalEndDate]
+                                                          THEN p.[decPromotionalPrice] ELSE p.[decSelling] END
+                                           FROM [dbo].[tblInvPrice] p WHERE p.[strPartNumber] = #t.[strPartNumber] AND p.[strPricelist] = @SQPricelist
+                                             AND CAST(p.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID), 0),
+            [dteUpdatedDate] = (SELECT MAX(k.[dteUpdatedDate]) FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                  AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID);
+        UPDATE #t SET
+            [decPriceFrom] = (SELECT TOP 1 k.[decPriceFrom] FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID ORDER BY k.[dteUpdatedDate] DESC),
+            [decPriceTo] = (SELECT TOP 1 k.[decPriceTo] FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID ORDER BY k.[dteUpdatedDate] DESC);
+        DELETE FROM #t WHERE [dteUpdatedDate] IS NULL OR (@SQPriceSince IS NOT NULL AND [dteUpdatedDate] < @SQPriceSince);
+    END
+    IF ISNULL(@SQShowOnHandQtyOnly, 0) = 1 DELETE FROM #t WHERE [decSumOnHand] <= 0;
+    DECLARE @rows int = (SELECT COUNT(*) FROM #t);
+    CREATE TABLE #s ([strPartNumber] nvarchar(100), [SerialNumber] nvarchar(255), [decQty] decimal(19,4));
+    INSERT INTO #s SELECT x.[strPartNumber], x.[strSerialNumber], ISNULL(x.[decQty], 1) FROM [dbo].[tblInvSerialExt] x INNER JOIN #t ON #t.[strPartNumber] = x.[strPartNumber]
+    WHERE ISNULL(x.[intStatus], 0) = 0 AND (@allLoc = 1 OR x.[strLocName] = @SQLocation) AND (@allLoc = 1 OR @allBin = 1 OR x.[strBinCode] = @SQBinCode);
+    SET @rows = (SELECT COUNT(*) FROM #s);
+    SELECT [bitSelect], [strPartNumber], [strDesc], [strCategory], [strSubCategory], [decSelling], [decSumOnHand], [intAmount], [dteUpdatedDate], [intRowCount], [SerialNumber], [strInvSerialType]
+    FROM (SELECT 0 AS [bitSelect], t.[strPartNumber], t.[strDesc], t.[strCategory], t.[strSubCategory], CAST(t.[decSelling] AS decimal(19,4)) AS [decSelling],
+              CAST(t.[decSumOnHand] AS decimal(19,4)) AS [decSumOnHand], CASE WHEN ISNULL(@SQApply, 0) = 1 THEN CAST(s.[decQty] AS int) ELSE 1 END AS [intAmount],
+              t.[dteUpdatedDate], @rows AS [intRowCount], s.[SerialNumber], t.[strInvSerialType], ROW_NUMBER() OVER (ORDER BY t.[strPartNumber], s.[SerialNumber]) AS [RowNum]
+          FROM #t t INNER JOIN #s s ON s.[strPartNumber] = t.[strPartNumber]) g
+    WHERE g.[RowNum] > (@PageNum - 1) * @PageSize AND g.[RowNum] <= @PageNum * @PageSize
+    ORDER BY g.[RowNum];
+END
+GO
+
+-- The items of a bulk label run (@SQPartNumber, a comma list of item numbers) as
+-- prGetBulkLabelPrintingItems lists them, with the last price change and the serial type.
+CREATE PROCEDURE [dbo].[prGetBulkLabelPrintingItemsSerial]
+    @SQDate datetime = NULL,
+    @SQApply bit = 0,
+    @SQCategory nvarchar(255) = NULL,
+    @SQSubCategory nvarchar(255) = NULL,
+    @SQLocation nvarchar(255) = NULL,
+    @SQSearch nvarchar(255) = NULL,
+    @SQWithPrice bit = 0,
+    @SQPricelist nvarchar(255) = NULL,
+    @SQuidPriceBasedID nvarchar(100) = NULL,
+    @SQPriceSince datetime = NULL,
+    @SQShowPrices bit = 0,
+    @SQShowOnHandQtyOnly bit = 0,
+    @SQBinCode nvarchar(100) = NULL,
+    @SQPartNumber nvarchar(max) = NULL,
+    @PageSize int = 25,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @allLoc bit = CASE WHEN ISNULL(@SQLocation, '') = '' OR @SQLocation LIKE '<<ALL%' THEN 1 ELSE 0 END;
+    DECLARE @allBin bit = CASE WHEN ISNULL(@SQBinCode, '') = '' OR @SQBinCode LIKE '<<ALL%' THEN 1 ELSE 0 END;
+    CREATE TABLE #t ([strPartNumber] nvarchar(100), [strDesc] nvarchar(255), [strCategory] nvarchar(255), [strSubCategory] nvarchar(255), [strInvSerialType] nvarchar(100),
+        [decSumOnHand] decimal(19,4), [decSelling] decimal(19,4), [dteUpdatedDate] datetime, [decPriceFrom] decimal(19,4), [decPriceTo] decimal(19,4));
+    INSERT INTO #t
+    SELECT i.[strPartNumber], i.[strDesc], i.[strCategory], i.[strSubCategory], i.[strInvSerialType],
+        CASE WHEN @allLoc = 1 THEN ISNULL(i.[decSumOnHand], 0)
+             WHEN @allBin = 1 THEN ISNULL((SELECT SUM(e.[decOnHand]) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber] AND e.[strLocName] = @SQLocation), 0)
+             ELSE ISNULL((SELECT SUM(b.[decOnHand]) FROM [dbo].[tblInvExtBin] b INNER JOIN [dbo].[tblInvLocBin] l ON l.[lngId] = b.[lngBinId]
+                          WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strLocName] = @SQLocation AND l.[strBinCode] = @SQBinCode), 0) END,
+        0, i.[dteLastUpdated], NULL, NULL
+    FROM [dbo].[tblInv] i
+    WHERE ISNULL(i.[bitInactive], 0) = 0
+      AND (ISNULL(@SQCategory, '') = '' OR @SQCategory LIKE '<<ALL%' OR i.[strCategory] = @SQCategory)
+      AND (ISNULL(@SQSubCategory, '') = '' OR @SQSubCategory LIKE '<<ALL%' OR i.[strSubCategory] = @SQSubCategory)
+      AND (ISNULL(@SQSearch, '') = '' OR i.[strPartNumber] LIKE '%' + @SQSearch + '%' OR i.[strDesc] LIKE '%' + @SQSearch + '%' OR i.[strBarCode] LIKE '%' + @SQSearch + '%')
+      AND (ISNULL(@SQPartNumber, '') = '' OR i.[strPartNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQPartNumber, ',')))
+      AND (@allLoc = 1 OR EXISTS (SELECT 1 FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber] AND e.[strLocName] = @SQLocation))
+      AND (@allLoc = 1 OR @allBin = 1 OR EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] b INNER JOIN [dbo].[tblInvLocBin] l ON l.[lngId] = b.[lngBinId]
+                                                WHERE b.[strPartNumber] = i.[strPartNumber] AND b.[strLocName] = @SQLocation AND l.[strBinCode] = @SQBinCode));
+    IF ISNULL(@SQWithPrice, 0) = 1
+    BEGIN
+        UPDATE #t SET [decSelling] = ISNULL((SELECT TOP 1 CASE WHEN ISNULL(p.[bitPromotionalPricing], 0) = 1 AND @SQDate >= p.[dtePromotionalStartDate] AND @SQDate <= p.[dtePromotionalEndDate]
+                                                          THEN p.[decPromotionalPrice] ELSE p.[decSelling] END
+                                           FROM [dbo].[tblInvPrice] p WHERE p.[strPartNumber] = #t.[strPartNumber] AND p.[strPricelist] = @SQPricelist
+                                             AND CAST(p.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID), 0),
+            [dteUpdatedDate] = (SELECT MAX(k.[dteUpdatedDate]) FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                  AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID);
+        UPDATE #t SET
+            [decPriceFrom] = (SELECT TOP 1 k.[decPriceFrom] FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID ORDER BY k.[dteUpdatedDate] DESC),
+            [decPriceTo] = (SELECT TOP 1 k.[decPriceTo] FROM [dbo].[tblInvPriceTracking] k WHERE k.[strPartNumber] = #t.[strPartNumber] AND k.[strPricelist] = @SQPricelist
+                                AND CAST(k.[uidPriceBasedID] AS nvarchar(100)) = @SQuidPriceBasedID ORDER BY k.[dteUpdatedDate] DESC);
+        DELETE FROM #t WHERE [dteUpdatedDate] IS NULL OR (@SQPriceSince IS NOT NULL AND [dteUpdatedDate] < @SQPriceSince);
+    END
+    IF ISNULL(@SQShowOnHandQtyOnly, 0) = 1 DELETE FROM #t WHERE [decSumOnHand] <= 0;
+    DECLARE @rows int = (SELECT COUNT(*) FROM #t);
+    SELECT [bitSelect], [strPartNumber], [strDesc], [strCategory], [strSubCategory], [decSelling], [decSumOnHand], [intAmount], [dteUpdatedDate], [intRowCount], [decPriceFrom], [decPriceTo], [strInvSerialType]
+    FROM (SELECT 0 AS [bitSelect], [strPartNumber], [strDesc], [strCategory], [strSubCategory], CAST([decSelling] AS decimal(19,4)) AS [decSelling],
+              CAST([decSumOnHand] AS decimal(19,4)) AS [decSumOnHand], CASE WHEN ISNULL(@SQApply, 0) = 1 THEN CAST([decSumOnHand] AS int) ELSE 1 END AS [intAmount],
+              [dteUpdatedDate], @rows AS [intRowCount], CAST(ISNULL([decPriceFrom], 0) AS decimal(19,4)) AS [decPriceFrom], CAST(ISNULL([decPriceTo], 0) AS decimal(19,4)) AS [decPriceTo], [strInvSerialType], ROW_NUMBER() OVER (ORDER BY [strPartNumber]) AS [RowNum]
+          FROM #t) g
+    WHERE g.[RowNum] > (@PageNum - 1) * @PageSize AND g.[RowNum] <= @PageNum * @PageSize
+    ORDER BY g.[RowNum];
+END
+GO
+
+-- ===================== Comparative balance sheet (010 DAL.23, 001 ucRptBalSheetComp) =====================
+-- The balance sheet accounts of the two years compared, read by position: number, description,
+-- type, group, opening balance in year 1, opening balance in year 2, class. Each year is the
+-- current, the previous or a history year (@SQuidYearID1/2).
+CREATE PROCEDURE [dbo].[SPRptBalSheetCompLoadQuery_1]
+    @optCurrentYear1_IsChecked bit = 1,
+    @optCurrentYear2_IsChecked bit = 0,
+    @optPreviousYear1_IsChecked bit = 0,
+    @optPreviousYear2_IsChecked bit = 1,
+    @optHistoryYear1_IsChecked bit = 0,
+    @optHistoryYear2_IsChecked bit = 0,
+    @SQuidYearID1 uniqueidentifier = NULL,
+    @SQuidYearID2 uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a1 ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [decOpenBalance] decimal(19,4), [intAccClass] int);
+    CREATE TABLE #a2 ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [decOpenBalance] decimal(19,4), [intAccClass] int);
+    IF ISNULL(@optHistoryYear1_IsChecked, 0) = 1
+        INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsHist] WHERE [intAccType] < 4 AND [uidYearID] = @SQuidYearID1;
+    ELSE IF ISNULL(@optPreviousYear1_IsChecked, 0) = 1
+        INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsLY] WHERE [intAccType] < 4;
+    ELSE
+        INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccounts] WHERE [intAccType] < 4;
+    IF ISNULL(@optHistoryYear2_IsChecked, 0) = 1
+        INSERT INTO #a2 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsHist] WHERE [intAccType] < 4 AND [uidYearID] = @SQuidYearID2;
+    ELSE IF ISNULL(@optPreviousYear2_IsChecked, 0) = 1
+        INSERT INTO #a2 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsLY] WHERE [intAccType] < 4;
+    ELSE
+        INSERT INTO #a2 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccounts] WHERE [intAccType] < 4;
+    INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], 0, [intAccClass] FROM #a2 WHERE [intGLNumber] NOT IN (SELECT [intGLNumber] FROM #a1);
+    SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType], CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL(a.[decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance1],
+        CAST(ISNULL((SELECT SUM(b.[decOpenBalance]) FROM #a2 b WHERE b.[intGLNumber] = a.[intGLNumber]), 0) AS decimal(19,4)) AS [decOpenBalance2],
+        CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass]
+    FROM #a1 a
+    ORDER BY a.[intAccType], a.[intAccClass], a.[intGLNumber];
+END
+GO
+
+-- The current earnings of year 1 as at its date, as SPRptBalSheetLoadQuery_1_2 gives them.
+CREATE PROCEDURE [dbo].[SPRptBalSheetCompLoadQuery_2_1]
+    @optCurrentYear1_IsChecked bit = 1,
+    @optPreviousYear1_IsChecked bit = 0,
+    @optHistoryYear1_IsChecked bit = 0,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBalSheetLoadQuery_1_2] @optCurrentYear_IsChecked = @optCurrentYear1_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear1_IsChecked,
+        @optHistoryYear_IsChecked = @optHistoryYear1_IsChecked, @SQAsAtDate = @SQAsAtDate, @SQuidYearID = @SQuidYearID,
+        @SQintoAccountLegendRev_GLNumberFrom = @SQintoAccountLegendRev_GLNumberFrom, @SQintoAccountLegendRev_GLNumberTo = @SQintoAccountLegendRev_GLNumberTo,
+        @SQintoAccountLegendExp_GLNumberFrom = @SQintoAccountLegendExp_GLNumberFrom, @SQintoAccountLegendExp_GLNumberTo = @SQintoAccountLegendExp_GLNumberTo;
+END
+GO
+
+-- The current earnings of year 2 as at its date.
+CREATE PROCEDURE [dbo].[SPRptBalSheetCompLoadQuery_2_2]
+    @optCurrentYear2_IsChecked bit = 0,
+    @optPreviousYear2_IsChecked bit = 1,
+    @optHistoryYear2_IsChecked bit = 0,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBalSheetLoadQuery_1_2] @optCurrentYear_IsChecked = @optCurrentYear2_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear2_IsChecked,
+        @optHistoryYear_IsChecked = @optHistoryYear2_IsChecked, @SQAsAtDate = @SQAsAtDate, @SQuidYearID = @SQuidYearID,
+        @SQintoAccountLegendRev_GLNumberFrom = @SQintoAccountLegendRev_GLNumberFrom, @SQintoAccountLegendRev_GLNumberTo = @SQintoAccountLegendRev_GLNumberTo,
+        @SQintoAccountLegendExp_GLNumberFrom = @SQintoAccountLegendExp_GLNumberFrom, @SQintoAccountLegendExp_GLNumberTo = @SQintoAccountLegendExp_GLNumberTo;
+END
+GO
+
+-- What was posted to each account of year 1 up to its as-at date.
+CREATE PROCEDURE [dbo].[SPRptBalSheetCompLoadQuery_3_1]
+    @optCurrentYear1_IsChecked bit = 1,
+    @optPreviousYear1_IsChecked bit = 0,
+    @optHistoryYear1_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQAsAtDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBalSheetLoadQuery_1_3] @optCurrentYear_IsChecked = @optCurrentYear1_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear1_IsChecked,
+        @optHistoryYear_IsChecked = @optHistoryYear1_IsChecked, @SQuidYearID = @SQuidYearID, @SQAsAtDate = @SQAsAtDate;
+END
+GO
+
+-- What was posted to each account of year 2 up to its as-at date.
+CREATE PROCEDURE [dbo].[SPRptBalSheetCompLoadQuery_3_2]
+    @optCurrentYear2_IsChecked bit = 0,
+    @optPreviousYear2_IsChecked bit = 1,
+    @optHistoryYear2_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQAsAtDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBalSheetLoadQuery_1_3] @optCurrentYear_IsChecked = @optCurrentYear2_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear2_IsChecked,
+        @optHistoryYear_IsChecked = @optHistoryYear2_IsChecked, @SQuidYearID = @SQuidYearID, @SQAsAtDate = @SQAsAtDate;
+END
+GO
+
+-- The project allocations made for a document before it is posted, by document type
+-- (Palladium.Common.Enums.ProjectAllocationType) and number.
+CREATE TABLE [dbo].[tblProjectAllocations] (
+    [intDocType] tinyint NOT NULL,
+    [strDocNumber] nvarchar(100) NOT NULL,
+    [intLineNo] int NULL,
+    [strProjNumber] nvarchar(100) NULL,
+    [strStage] nvarchar(100) NULL,
+    [strDepartment] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(100) NULL
+)
+GO
+
+-- CRM lists: the types of actions, the statuses of activities and of actions, and the priorities.
+CREATE TABLE [dbo].[tblCRMActionTypes] (
+    [strActionType] nvarchar(100) NOT NULL PRIMARY KEY,
+    [strActionDescription] nvarchar(255) NULL,
+    [bitIsEmailAction] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strCreatedUser] nvarchar(255) NULL,
+    [dteCreatedDate] datetime NULL,
+    [strUpdatedUser] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActivityStatus] (
+    [strStatusType] nvarchar(100) NOT NULL PRIMARY KEY,
+    [strStatusDescription] nvarchar(255) NULL,
+    [intStatusGroup] int NULL,
+    [bitPredefined] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strCreatedUser] nvarchar(255) NULL,
+    [dteCreatedDate] datetime NULL,
+    [strUpdatedUser] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActionStatus] (
+    [strStatusType] nvarchar(100) NOT NULL PRIMARY KEY,
+    [strStatusDescription] nvarchar(255) NULL,
+    [intStatusGroup] int NULL,
+    [bitPredefined] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strCreatedUser] nvarchar(255) NULL,
+    [dteCreatedDate] datetime NULL,
+    [strUpdatedUser] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMPriorities] (
+    [strPriorityType] nvarchar(100) NOT NULL PRIMARY KEY,
+    [strPriorityDescription] nvarchar(255) NULL,
+    [intPriorityGroup] int NULL,
+    [bitPredefined] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strCreatedUser] nvarchar(255) NULL,
+    [dteCreatedDate] datetime NULL,
+    [strUpdatedUser] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL
+)
+GO
+
+-- ===================== Budgets: named budgets, item targets, budget reports (012 BudgetsTargetsDB, 010 DAL.22/23, 001 ucRptBudget*) =====================
+-- Named budgets (several per year): per account (bitGLAccount 1) or per account and department.
+CREATE TABLE [dbo].[tblMultiBudgets] (
+    [strBudgetName] nvarchar(100) NOT NULL,
+    [strBudgetDesc] nvarchar(255) NULL,
+    [bitGLAccount] bit NULL DEFAULT 1,
+    [bitInactive] bit NULL DEFAULT 0,
+    [bitCapex] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblMultiBudgets] PRIMARY KEY ([strBudgetName])
+)
+GO
+
+CREATE TABLE [dbo].[tblMultiBudgetsDT] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strBudgetName] nvarchar(100) NOT NULL,
+    [intGLNumber] nvarchar(50) NOT NULL,
+    [intDept] int NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblMultiBudgetsDT] PRIMARY KEY ([lngId])
+)
+GO
+
+-- Sales targets per item and period (InvTEntity), beside tblCustomersT and tblSalesPersonsT.
+CREATE TABLE [dbo].[tblInvT] (
+    [strPartNumber] nvarchar(100) NOT NULL,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblInvT] PRIMARY KEY ([strPartNumber])
+)
+GO
+
+-- Date of the latest journal of the current year (the budget screens' default finish date).
+CREATE PROCEDURE [dbo].[SPRptBusinessLogic_Loaded_1]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT MAX([dteJournalDate]) AS [dteMaxJournalDate] FROM [dbo].[tblJournal] HAVING MAX([dteJournalDate]) IS NOT NULL;
+END
+GO
+
+-- Date of the latest journal of the previous year; no row when there is none.
+CREATE PROCEDURE [dbo].[SPRptBusinessLogic_Loaded_2]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT MAX([dteJournalDate]) AS [dteMaxJournalDate] FROM [dbo].[tblJournalLY] HAVING MAX([dteJournalDate]) IS NOT NULL;
+END
+GO
+
+-- The balance sheet accounts of the current or previous year with their budget periods.
+CREATE PROCEDURE [dbo].[SPRptBudgetBalanceSheetLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType], CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL(a.[decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass],
+            CAST(ISNULL(b.[decPeriod1], 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(b.[decPeriod2], 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(b.[decPeriod3], 0) AS decimal(19,4)) AS [decPeriod3],
+            CAST(ISNULL(b.[decPeriod4], 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(b.[decPeriod5], 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(b.[decPeriod6], 0) AS decimal(19,4)) AS [decPeriod6],
+            CAST(ISNULL(b.[decPeriod7], 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(b.[decPeriod8], 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(b.[decPeriod9], 0) AS decimal(19,4)) AS [decPeriod9],
+            CAST(ISNULL(b.[decPeriod10], 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(b.[decPeriod11], 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(b.[decPeriod12], 0) AS decimal(19,4)) AS [decPeriod12]
+        FROM [dbo].[tblAccountsLY] a LEFT JOIN [dbo].[tblAcctBudgetsLY] b ON b.[intGLNumber] = a.[intGLNumber]
+        WHERE a.[intAccType] < 4 ORDER BY a.[intAccType], a.[intAccClass], a.[intGLNumber];
+    ELSE
+        SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType], CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+            CAST(ISNULL(a.[decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass],
+            CAST(ISNULL(b.[decPeriod1], 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(b.[decPeriod2], 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(b.[decPeriod3], 0) AS decimal(19,4)) AS [decPeriod3],
+            CAST(ISNULL(b.[decPeriod4], 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(b.[decPeriod5], 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(b.[decPeriod6], 0) AS decimal(19,4)) AS [decPeriod6],
+            CAST(ISNULL(b.[decPeriod7], 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(b.[decPeriod8], 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(b.[decPeriod9], 0) AS decimal(19,4)) AS [decPeriod9],
+            CAST(ISNULL(b.[decPeriod10], 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(b.[decPeriod11], 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(b.[decPeriod12], 0) AS decimal(19,4)) AS [decPeriod12]
+        FROM [dbo].[tblAccounts] a LEFT JOIN [dbo].[tblAcctBudgets] b ON b.[intGLNumber] = a.[intGLNumber]
+        WHERE a.[intAccType] < 4 ORDER BY a.[intAccType], a.[intAccClass], a.[intGLNumber];
+END
+GO
+
+-- The net income account and what goes into it between the dates (read by position: account,
+-- revenue postings, expense postings, revenue opening balances, expense opening balances), for
+-- the current year; _2_2 the previous year, _2_3 a history year.
+CREATE PROCEDURE [dbo].[SPRptBudgetBalanceSheetLoadQuery_2]
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @len int = ISNULL((SELECT TOP 1 [intSeg1Length] FROM [dbo].[tblGLSegmentFormatSetup]), 0);
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [decOpenBalance] decimal(19,4), [bitLinkCEarnings] bit);
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decAmount] decimal(19,4));
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [decOpenBalance], [bitLinkCEarnings] FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID;
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate AND j.[uidYearID] = @SQuidYearID AND e.[uidYearID] = @SQuidYearID;
+    END
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [decOpenBalance], [bitLinkCEarnings] FROM [dbo].[tblAccountsLY];
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate;
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [decOpenBalance], [bitLinkCEarnings] FROM [dbo].[tblAccounts];
+        INSERT INTO #p SELECT e.[intGLNumber], e.[decAmount] FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate;
+    END
+    SELECT (SELECT TOP 1 [intGLNumber] FROM #a WHERE ISNULL([bitLinkCEarnings], 0) = 1) AS [intGLNumber],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #p WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendRev_GLNumberFrom AND @SQintoAccountLegendRev_GLNumberTo), 0) AS decimal(19,4)) AS [ProfitPlus],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #p WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendExp_GLNumberFrom AND @SQintoAccountLegendExp_GLNumberTo), 0) AS decimal(19,4)) AS [ProfitMinus],
+        CAST(ISNULL((SELECT SUM([decOpenBalance]) FROM #a WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendRev_GLNumberFrom AND @SQintoAccountLegendRev_GLNumberTo), 0) AS decimal(19,4)) AS [AccumPlus],
+        CAST(ISNULL((SELECT SUM([decOpenBalance]) FROM #a WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendExp_GLNumberFrom AND @SQintoAccountLegendExp_GLNumberTo), 0) AS decimal(19,4)) AS [AccumMinus];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBudgetBalanceSheetLoadQuery_2_2]
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBudgetBalanceSheetLoadQuery_2] @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate,
+        @SQintoAccountLegendExp_GLNumberFrom = @SQintoAccountLegendExp_GLNumberFrom, @SQintoAccountLegendRev_GLNumberTo = @SQintoAccountLegendRev_GLNumberTo,
+        @SQintoAccountLegendRev_GLNumberFrom = @SQintoAccountLegendRev_GLNumberFrom, @SQintoAccountLegendExp_GLNumberTo = @SQintoAccountLegendExp_GLNumberTo,
+        @optPreviousYear_IsChecked = 1;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBudgetBalanceSheetLoadQuery_2_3]
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @SQuidYearID uniqueidentifier
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBudgetBalanceSheetLoadQuery_2] @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate,
+        @SQintoAccountLegendExp_GLNumberFrom = @SQintoAccountLegendExp_GLNumberFrom, @SQintoAccountLegendRev_GLNumberTo = @SQintoAccountLegendRev_GLNumberTo,
+        @SQintoAccountLegendRev_GLNumberFrom = @SQintoAccountLegendRev_GLNumberFrom, @SQintoAccountLegendExp_GLNumberTo = @SQintoAccountLegendExp_GLNumberTo,
+        @optHistoryYear_IsChecked = 1, @SQuidYearID = @SQuidYearID;
+END
+GO
+
+-- What was posted to each account between the dates: current year (_1), previous year (_2),
+-- a history year (_3). Read by position: account, amount.
+CREATE PROCEDURE [dbo].[SPRptFilterOptYearBusinessLogic_1]
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+    FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate
+    GROUP BY e.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFilterOptYearBusinessLogic_2]
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+    FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+    WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate
+    GROUP BY e.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFilterOptYearBusinessLogic_3]
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @SQuidYearID uniqueidentifier
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+    FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID] AND j.[uidYearID] = e.[uidYearID]
+    WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate AND e.[uidYearID] = @SQuidYearID
+    GROUP BY e.[intGLNumber];
+END
+GO
+
+-- The contract income report's postings between the dates: current (_1) and previous year (_2).
+CREATE PROCEDURE [dbo].[SPRptFilterOptYearBusinessLogicContract_1]
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptFilterOptYearBusinessLogic_1] @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFilterOptYearBusinessLogicContract_2]
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptFilterOptYearBusinessLogic_2] @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+END
+GO
+
+-- The contract billing booked to the accounts of the list ("'0,acc,acc,0'") for contracts set up
+-- in the period: account, value of the contract lines (before tax).
+CREATE PROCEDURE [dbo].[SPRptFilterSubAccountsBusinessLogicContracts_1]
+    @SQGLNumber nvarchar(max),
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[intGLNumber], CAST(SUM(ISNULL(e.[decAmount], 0)) AS decimal(19,4)) AS [decAmount]
+    FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+    WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate
+      AND e.[intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@SQGLNumber, '''', ''), ','))
+    GROUP BY e.[intGLNumber];
+END
+GO
+
+-- The budgets of the accounts of the list ("'0,acc,acc,0'"), read by position: account,
+-- description, type, periods 1 to 12. _1 and _3 the current year's, _2 and _4 the previous year's.
+CREATE PROCEDURE [dbo].[SPRptFilterSubAccountsBusinessLogic_1]
+    @SQGLNumber nvarchar(max)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(b.[decPeriod1], 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(b.[decPeriod2], 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(b.[decPeriod3], 0) AS decimal(19,4)) AS [decPeriod3],
+        CAST(ISNULL(b.[decPeriod4], 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(b.[decPeriod5], 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(b.[decPeriod6], 0) AS decimal(19,4)) AS [decPeriod6],
+        CAST(ISNULL(b.[decPeriod7], 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(b.[decPeriod8], 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(b.[decPeriod9], 0) AS decimal(19,4)) AS [decPeriod9],
+        CAST(ISNULL(b.[decPeriod10], 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(b.[decPeriod11], 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(b.[decPeriod12], 0) AS decimal(19,4)) AS [decPeriod12]
+    FROM [dbo].[tblAccounts] a INNER JOIN [dbo].[tblAcctBudgets] b ON b.[intGLNumber] = a.[intGLNumber]
+    WHERE a.[intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@SQGLNumber, '''', ''), ','))
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFilterSubAccountsBusinessLogic_2]
+    @SQGLNumber nvarchar(max)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(b.[decPeriod1], 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(b.[decPeriod2], 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(b.[decPeriod3], 0) AS decimal(19,4)) AS [decPeriod3],
+        CAST(ISNULL(b.[decPeriod4], 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(b.[decPeriod5], 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(b.[decPeriod6], 0) AS decimal(19,4)) AS [decPeriod6],
+        CAST(ISNULL(b.[decPeriod7], 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(b.[decPeriod8], 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(b.[decPeriod9], 0) AS decimal(19,4)) AS [decPeriod9],
+        CAST(ISNULL(b.[decPeriod10], 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(b.[decPeriod11], 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(b.[decPeriod12], 0) AS decimal(19,4)) AS [decPeriod12]
+    FROM [dbo].[tblAccountsLY] a INNER JOIN [dbo].[tblAcctBudgetsLY] b ON b.[intGLNumber] = a.[intGLNumber]
+    WHERE a.[intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@SQGLNumber, '''', ''), ','))
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFilterSubAccountsBusinessLogic_3]
+    @SQAcct nvarchar(max)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptFilterSubAccountsBusinessLogic_1] @SQGLNumber = @SQAcct;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptFilterSubAccountsBusinessLogic_4]
+    @SQAcct nvarchar(max)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptFilterSubAccountsBusinessLogic_2] @SQGLNumber = @SQAcct;
+END
+GO
+
+-- The accounts of the list with their periods in the named budget (an account with no line in
+-- it has zeros), read by position as SPRptFilterSubAccountsBusinessLogic_1.
+CREATE PROCEDURE [dbo].[SPRptFilterSubAccountsBusinessLogic_MultiGL]
+    @SQAcct nvarchar(max),
+    @SQBudgetName nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(SUM(b.[decPeriod1]), 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(SUM(b.[decPeriod2]), 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(SUM(b.[decPeriod3]), 0) AS decimal(19,4)) AS [decPeriod3],
+        CAST(ISNULL(SUM(b.[decPeriod4]), 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(SUM(b.[decPeriod5]), 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(SUM(b.[decPeriod6]), 0) AS decimal(19,4)) AS [decPeriod6],
+        CAST(ISNULL(SUM(b.[decPeriod7]), 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(SUM(b.[decPeriod8]), 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(SUM(b.[decPeriod9]), 0) AS decimal(19,4)) AS [decPeriod9],
+        CAST(ISNULL(SUM(b.[decPeriod10]), 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(SUM(b.[decPeriod11]), 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(SUM(b.[decPeriod12]), 0) AS decimal(19,4)) AS [decPeriod12]
+    FROM [dbo].[tblAccounts] a
+    LEFT JOIN [dbo].[tblMultiBudgetsDT] b ON b.[intGLNumber] = a.[intGLNumber] AND b.[strBudgetName] = @SQBudgetName
+    WHERE a.[intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@SQAcct, '''', ''), ','))
+    GROUP BY a.[intGLNumber], a.[strDesc], a.[intAccType]
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+-- The accounts that carry a budget in the current (or previous) year, inactive ones when asked.
+CREATE PROCEDURE [dbo].[SPRptBudgets_1]
+    @bitoptCurrentYear bit = 1,
+    @bitoptInActive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@bitoptCurrentYear, 1) = 1
+        SELECT a.[intGLNumber], a.[strDesc] FROM [dbo].[tblAccounts] a
+        WHERE ISNULL(a.[bitBudget], 0) = 1 AND (ISNULL(@bitoptInActive, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0) ORDER BY a.[intGLNumber];
+    ELSE
+        SELECT a.[intGLNumber], a.[strDesc] FROM [dbo].[tblAccountsLY] a
+        WHERE ISNULL(a.[bitBudget], 0) = 1 AND (ISNULL(@bitoptInActive, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0) ORDER BY a.[intGLNumber];
+END
+GO
+
+-- The accounts of a named budget, inactive ones when asked.
+CREATE PROCEDURE [dbo].[SPRptBudgets_MultiGL]
+    @SQBudgetName nvarchar(100),
+    @bitoptInActive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.[intGLNumber], a.[strDesc] FROM [dbo].[tblAccounts] a
+    WHERE a.[intGLNumber] IN (SELECT [intGLNumber] FROM [dbo].[tblMultiBudgetsDT] WHERE [strBudgetName] = @SQBudgetName)
+      AND (ISNULL(@bitoptInActive, 0) = 1 OR ISNULL(a.[bitInactive], 0) = 0)
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+-- The income statement accounts for the budget reports, as SPRptIncomeLoadQuery_1_1 gives them:
+-- current year (_1_1) and previous year (_1_2).
+CREATE PROCEDURE [dbo].[SPRptBudgetIncomeSetupLoadQuery_1_1]
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_1] @optCurrentYear_IsChecked = 1, @optPreviousYear_IsChecked = 0, @optHistoryYear_IsChecked = 0,
+        @CostOfGoodsSold = @CostOfGoodsSold, @InterestExpense = @InterestExpense, @IncomeTaxExpense = @IncomeTaxExpense, @Revenue = @Revenue,
+        @OperatingRevenue = @OperatingRevenue, @intOINum = @intOINum, @Expense = @Expense;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptBudgetIncomeSetupLoadQuery_1_2]
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_1] @optCurrentYear_IsChecked = 0, @optPreviousYear_IsChecked = 1, @optHistoryYear_IsChecked = 0,
+        @CostOfGoodsSold = @CostOfGoodsSold, @InterestExpense = @InterestExpense, @IncomeTaxExpense = @IncomeTaxExpense, @Revenue = @Revenue,
+        @OperatingRevenue = @OperatingRevenue, @intOINum = @intOINum, @Expense = @Expense;
+END
+GO
+
+-- The contract income report's accounts: current year (_1_1) and previous year (_1_2).
+CREATE PROCEDURE [dbo].[SPRptContractIncomeSetupLoadQuery_1_1]
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_1] @optCurrentYear_IsChecked = 1, @optPreviousYear_IsChecked = 0, @optHistoryYear_IsChecked = 0,
+        @CostOfGoodsSold = @CostOfGoodsSold, @InterestExpense = @InterestExpense, @IncomeTaxExpense = @IncomeTaxExpense, @Revenue = @Revenue,
+        @OperatingRevenue = @OperatingRevenue, @intOINum = @intOINum, @Expense = @Expense;
+END
+GO
+
+CREATE PROCEDURE [dbo].[SPRptContractIncomeSetupLoadQuery_1_2]
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_1] @optCurrentYear_IsChecked = 0, @optPreviousYear_IsChecked = 1, @optHistoryYear_IsChecked = 0,
+        @CostOfGoodsSold = @CostOfGoodsSold, @InterestExpense = @InterestExpense, @IncomeTaxExpense = @IncomeTaxExpense, @Revenue = @Revenue,
+        @OperatingRevenue = @OperatingRevenue, @intOINum = @intOINum, @Expense = @Expense;
+END
+GO
+
+-- The income statement accounts of the comparison with last year, read by position: account,
+-- description, type, group, balance this year, balance last year (its end balance), class.
+CREATE PROCEDURE [dbo].[SPRptBudgetIncomeFSetLoadQuery_1]
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType], CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL(a.[decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL(a.[decLYEndBalance], 0) AS decimal(19,4)) AS [decLYEndBalance],
+        CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass],
+        CASE WHEN a.[intAccClass] = @CostOfGoodsSold THEN 1 WHEN a.[intAccClass] = @InterestExpense THEN 4 WHEN a.[intAccClass] = @IncomeTaxExpense THEN 5
+             WHEN a.[intAccType] = @Revenue AND a.[intAccClass] = @OperatingRevenue THEN 0 WHEN a.[intAccType] = @Revenue THEN @intOINum
+             WHEN a.[intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+    FROM [dbo].[tblAccounts] a WHERE a.[intAccType] >= @Revenue
+    ORDER BY [GroupSeq], a.[intAccType], a.[intAccClass], a.[intGLNumber];
+END
+GO
+
+-- How many accounts the previous year holds (none: no comparison can be made).
+CREATE PROCEDURE [dbo].[SPRptBudgetIncomeFSetLoadQuery_1_1]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(COUNT(*) AS int) AS [intCount] FROM [dbo].[tblAccountsLY];
+END
+GO
+
+-- ===================== General ledger and cash book listings (010 DAL.25, 001 ucRptGeneral / ucRptCashBook) =====================
+-- The ledger of the accounts of the list (@SQintAcc_inquery, "acc,acc,0") for the current,
+-- previous or a history year, in the date range or the journal range: per account a balance row
+-- (journal 0, the opening balance with what was posted before the range; left out with
+-- @SQOmitClosingBal) and a row per posting (Account, Description, AcctType, Date, Journal,
+-- Source, Comment, Debits, Credits, Amount, Balance, Currency, DebitsF, CreditsF) sorted by date
+-- or journal. @SQModule other than 0 keeps one module's journals; @chkShowUnallocOnly_IsChecked
+-- keeps the receipts and payments (@SQEntryTypeRec / @SQEntryTypePay) not yet fully allocated.
+CREATE PROCEDURE [dbo].[SPRptGeneralLoadQuery_Final]
+    @SQintAcc_inquery nvarchar(max),
+    @SQstrDesc_inquery nvarchar(max) = NULL,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQJourStart int = 0,
+    @SQJourEnd int = 0,
+    @SQModule int = 0,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @chkShowUnallocOnly_IsChecked bit = 0,
+    @optJournalRange_IsChecked bit = 0,
+    @optSortDate_IsChecked bit = 1,
+    @SQOmitClosingBal bit = 0,
+    @SQEntryTypeRec int = 5,
+    @SQEntryTypePay int = 6
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [decOpenBalance] decimal(19,4), [strCurrency] nvarchar(100));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [intEntryType] int, [intModule] int, [strSource] nvarchar(255), [strComment] nvarchar(max),
+        [intGLNumber] nvarchar(50), [decAmount] decimal(19,4), [decAmountF] decimal(19,4), [decUnAllocatedAmt] decimal(19,4), [strCurrency] nvarchar(100));
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [strDesc], [intAccType], [decOpenBalance], [strCurrency] FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID;
+        INSERT INTO #j SELECT j.[lngJourID], j.[dteJournalDate], j.[intEntryType], j.[intModule], j.[strSource], ISNULL(e.[strComment], j.[strComment]),
+            e.[intGLNumber], e.[decAmount], e.[decAmountF], e.[decUnAllocatedAmt], e.[strCurrency]
+        FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID] AND j.[uidYearID] = e.[uidYearID] WHERE e.[uidYearID] = @SQuidYearID;
+    END
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [strDesc], [intAccType], [decOpenBalance], [strCurrency] FROM [dbo].[tblAccountsLY];
+        INSERT INTO #j SELECT j.[lngJourID], j.[dteJournalDate], j.[intEntryType], j.[intModule], j.[strSource], ISNULL(e.[strComment], j.[strComment]),
+            e.[intGLNumber], e.[decAmount], e.[decAmountF], e.[decUnAllocatedAmt], e.[strCurrency]
+        FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID];
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [strDesc], [intAccType], [decOpenBalance], [strCurrency] FROM [dbo].[tblAccounts];
+        INSERT INTO #j SELECT j.[lngJourID], j.[dteJournalDate], j.[intEntryType], j.[intModule], j.[strSource], ISNULL(e.[strComment], j.[strComment]),
+            e.[intGLNumber], e.[decAmount], e.[decAmountF], e.[decUnAllocatedAmt], e.[strCurrency]
+        FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID];
+    END
+    DELETE FROM #a WHERE [intGLNumber] NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQintAcc_inquery, ','));
+    DELETE FROM #j WHERE [intGLNumber] NOT IN (SELECT [intGLNumber] FROM #a);
+    IF ISNULL(@SQModule, 0) <> 0 DELETE FROM #j WHERE ISNULL([intModule], 0) <> @SQModule;
+    CREATE TABLE #r ([Account] nvarchar(50), [Description] nvarchar(255), [AcctType] int, [Date] datetime, [Journal] bigint, [Source] nvarchar(255), [Comment] nvarchar(max),
+        [Amount] decimal(19,4), [AmountF] decimal(19,4), [Currency] nvarchar(100));
+    IF ISNULL(@SQOmitClosingBal, 0) = 0
+        INSERT INTO #r
+        SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], CASE WHEN ISNULL(@optJournalRange_IsChecked, 0) = 1 THEN NULL ELSE @SQStart END, 0, '', 'Balance brought forward',
+            ISNULL(a.[decOpenBalance], 0) + ISNULL((SELECT SUM(j.[decAmount]) FROM #j j WHERE j.[intGLNumber] = a.[intGLNumber]
+                AND ((ISNULL(@optJournalRange_IsChecked, 0) = 1 AND j.[lngJourID] < @SQJourStart) OR (ISNULL(@optJournalRange_IsChecked, 0) = 0 AND j.[dteJournalDate] < @SQStart))), 0),
+            0, a.[strCurrency]
+        FROM #a a;
+    INSERT INTO #r
+    SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], j.[dteJournalDate], j.[lngJourID], j.[strSource], j.[strComment], ISNULL(j.[decAmount], 0), ISNULL(j.[decAmountF], 0), j.[strCurrency]
+    FROM #j j INNER JOIN #a a ON a.[intGLNumber] = j.[intGLNumber]
+    WHERE ((ISNULL(@optJournalRange_IsChecked, 0) = 1 AND j.[lngJourID] >= @SQJourStart AND j.[lngJourID] <= @SQJourEnd)
+           OR (ISNULL(@optJournalRange_IsChecked, 0) = 0 AND j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQEnd))
+      AND (ISNULL(@chkShowUnallocOnly_IsChecked, 0) = 0 OR (j.[intEntryType] IN (@SQEntryTypeRec, @SQEntryTypePay) AND ISNULL(j.[decUnAllocatedAmt], 0) <> 0));
+    SELECT [Account], [Description], [AcctType], [Date], [Journal], [Source], [Comment],
+        CAST(CASE WHEN [Journal] <> 0 AND [Amount] > 0 THEN [Amount] ELSE 0 END AS decimal(19,4)) AS [Debits],
+        CAST(CASE WHEN [Journal] <> 0 AND [Amount] < 0 THEN -[Amount] ELSE 0 END AS decimal(19,4)) AS [Credits],
+        CAST([Amount] AS decimal(19,4)) AS [Amount], CAST([Amount] AS decimal(19,4)) AS [Balance], [Currency],
+        CAST(CASE WHEN [AmountF] > 0 THEN [AmountF] ELSE 0 END AS decimal(19,4)) AS [DebitsF],
+        CAST(CASE WHEN [AmountF] < 0 THEN -[AmountF] ELSE 0 END AS decimal(19,4)) AS [CreditsF]
+    FROM #r
+    ORDER BY [Account], CASE WHEN [Journal] = 0 THEN 0 ELSE 1 END,
+        CASE WHEN ISNULL(@optSortDate_IsChecked, 0) = 1 THEN [Date] END, [Journal];
+END
+GO
+
+-- The cash book of the bank accounts of the list ("0,acc,acc,0") between the dates, read by
+-- position: account, date, comment, source, journal, amount, "Dr" or "Cr", amount, entry type;
+-- in the bank's currency with @optBankCurrency_IsChecked.
+CREATE PROCEDURE [dbo].[SPRptCashBookLoadQuery_Final]
+    @SQintAcc nvarchar(max),
+    @SQstrDesc nvarchar(max) = NULL,
+    @optBankCurrency_IsChecked bit = 0,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #j ([intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strComment] nvarchar(max), [strSource] nvarchar(255), [lngJourID] bigint,
+        [decAmount] decimal(19,4), [intEntryType] int);
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+        INSERT INTO #j SELECT e.[intGLNumber], j.[dteJournalDate], ISNULL(e.[strComment], j.[strComment]), j.[strSource], j.[lngJourID],
+            CASE WHEN ISNULL(@optBankCurrency_IsChecked, 0) = 1 AND e.[decAmountF] IS NOT NULL AND e.[decAmountF] <> 0 THEN e.[decAmountF] ELSE e.[decAmount] END, j.[intEntryType]
+        FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID] AND j.[uidYearID] = e.[uidYearID]
+        WHERE e.[uidYearID] = @SQuidYearID AND j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQEnd;
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+        INSERT INTO #j SELECT e.[intGLNumber], j.[dteJournalDate], ISNULL(e.[strComment], j.[strComment]), j.[strSource], j.[lngJourID],
+            CASE WHEN ISNULL(@optBankCurrency_IsChecked, 0) = 1 AND e.[decAmountF] IS NOT NULL AND e.[decAmountF] <> 0 THEN e.[decAmountF] ELSE e.[decAmount] END, j.[intEntryType]
+        FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQEnd;
+    ELSE
+        INSERT INTO #j SELECT e.[intGLNumber], j.[dteJournalDate], ISNULL(e.[strComment], j.[strComment]), j.[strSource], j.[lngJourID],
+            CASE WHEN ISNULL(@optBankCurrency_IsChecked, 0) = 1 AND e.[decAmountF] IS NOT NULL AND e.[decAmountF] <> 0 THEN e.[decAmountF] ELSE e.[decAmount] END, j.[intEntryType]
+        FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQEnd;
+    SELECT [intGLNumber] AS [Account], [dteJournalDate] AS [Date], ISNULL([strComment], '') AS [Comment], ISNULL([strSource], '') AS [Source], [lngJourID] AS [Journal],
+        CAST(ABS([decAmount]) AS decimal(19,4)) AS [Amount], CASE WHEN [decAmount] < 0 THEN 'Cr' ELSE 'Dr' END AS [DebitCredit],
+        CAST(ABS([decAmount]) AS decimal(19,4)) AS [AmountExcl], CAST(ISNULL([intEntryType], 0) AS int) AS [EntryType]
+    FROM #j
+    WHERE [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQintAcc, ','))
+    ORDER BY [intGLNumber], [dteJournalDate], [lngJourID];
+END
+GO
+
+-- ===================== Financial report preview of a journal (010 DAL.23/24, 001 clFinancialReportPreview) =====================
+-- The journal being previewed: the lines of the saved journal @strREName and of journal
+-- @SQlngJourId (account, debits, credits). Used by the preview procedures below, whose rows are
+-- read by position: account, journal debits, journal credits, amount, type (1 what is posted,
+-- 2 the previewed journal's lines).
+CREATE PROCEDURE [dbo].[SPRptFPBalSheetLoadQuery_1_1]
+    @strGLNumber nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+    FROM [dbo].[tblAccounts]
+    WHERE [intAccType] < 4 AND (ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ',')))
+    ORDER BY [intAccType], [intAccClass], [intGLNumber];
+END
+GO
+
+-- The current earnings as at the date (as SPRptBalSheetLoadQuery_1_2) for the preview.
+CREATE PROCEDURE [dbo].[SPRptFPBalSheetLoadQuery_1_2]
+    @SQAsAtDate datetime,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBalSheetLoadQuery_1_2] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear_IsChecked,
+        @optHistoryYear_IsChecked = 0, @SQAsAtDate = @SQAsAtDate,
+        @SQintoAccountLegendRev_GLNumberFrom = @SQintoAccountLegendRev_GLNumberFrom, @SQintoAccountLegendRev_GLNumberTo = @SQintoAccountLegendRev_GLNumberTo,
+        @SQintoAccountLegendExp_GLNumberFrom = @SQintoAccountLegendExp_GLNumberFrom, @SQintoAccountLegendExp_GLNumberTo = @SQintoAccountLegendExp_GLNumberTo;
+END
+GO
+
+-- Posted to each account up to the as-at date (type 1; the previewed journal left out) and the
+-- previewed journal's lines (type 2).
+CREATE PROCEDURE [dbo].[SPRptFPBalSheetLoadQuery_1_3]
+    @SQAsAtDate datetime,
+    @strGLNumber nvarchar(max) = NULL,
+    @strREName nvarchar(255) = NULL,
+    @SQlngJourId bigint = 0,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decDebits] decimal(19,4), [decCredits] decimal(19,4), [decAmount] decimal(19,4), [intType] int);
+    IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate AND j.[lngJourID] <> ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntLY] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] <= @SQAsAtDate AND j.[lngJourID] <> ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEnt] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntryDocREDT] WHERE [strREName] = @strREName;
+    SELECT [intGLNumber], CAST([decDebits] AS decimal(19,4)) AS [decDebits], CAST([decCredits] AS decimal(19,4)) AS [decCredits], CAST([decAmount] AS decimal(19,4)) AS [decAmount], [intType]
+    FROM #p
+    WHERE ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ','))
+    ORDER BY [intType], [intGLNumber];
+END
+GO
+
+-- The trial balance preview: the accounts of the list (all when none is given).
+CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_1]
+    @strGLNumber nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass]
+    FROM [dbo].[tblAccounts]
+    WHERE ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ','))
+    ORDER BY [intGLNumber];
+END
+GO
+
+-- The trial balance preview: what is posted up to the date, with the previewed journal's lines.
+CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
+    @SQAsAtDate datetime,
+    @strGLNumber nvarchar(max) = NULL,
+    @strREName nvarchar(255) = NULL,
+    @SQlngJourId bigint = 0,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptFPBalSheetLoadQuery_1_3] @SQAsAtDate = @SQAsAtDate, @strGLNumber = @strGLNumber, @strREName = @strREName, @SQlngJourId = @SQlngJourId,
+        @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear_IsChecked;
+END
+GO
+
+-- The income statement preview: the income statement accounts of the list (all when none is given).
+CREATE PROCEDURE [dbo].[SPRptFPIncomeLoadQuery_1_1]
+    @strGLNumber nvarchar(max) = NULL,
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber], [strDesc], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType], CAST(ISNULL([intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL([decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance], CAST(ISNULL([intAccClass], 0) AS int) AS [intAccClass],
+        CASE WHEN [intAccClass] = @CostOfGoodsSold THEN 1 WHEN [intAccClass] = @InterestExpense THEN 4 WHEN [intAccClass] = @IncomeTaxExpense THEN 5
+             WHEN [intAccType] = @Revenue AND [intAccClass] = @OperatingRevenue THEN 0 WHEN [intAccType] = @Revenue THEN @intOINum
+             WHEN [intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+    FROM [dbo].[tblAccounts]
+    WHERE [intAccType] >= @Revenue AND (ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ',')))
+    ORDER BY [GroupSeq], [intAccType], [intAccClass], [intGLNumber];
+END
+GO
+
+-- The income statement preview: what is posted between the dates (type 1) and the previewed journal's lines (type 2).
+CREATE PROCEDURE [dbo].[SPRptFPIncomeLoadQuery_1_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @strGLNumber nvarchar(max) = NULL,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @strREName nvarchar(255) = NULL,
+    @SQlngJourId bigint = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decDebits] decimal(19,4), [decCredits] decimal(19,4), [decAmount] decimal(19,4), [intType] int);
+    IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish AND j.[lngJourID] <> ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntLY] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish AND j.[lngJourID] <> ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEnt] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntryDocREDT] WHERE [strREName] = @strREName;
+    SELECT [intGLNumber], CAST([decDebits] AS decimal(19,4)) AS [decDebits], CAST([decCredits] AS decimal(19,4)) AS [decCredits], CAST([decAmount] AS decimal(19,4)) AS [decAmount], [intType]
+    FROM #p
+    WHERE ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ','))
+    ORDER BY [intType], [intGLNumber];
+END
+GO
+
+CREATE TABLE [dbo].[tblOfflineReceiptsDT] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strReceiptsData] nvarchar(max) NULL,
+    [strReceiptActionType] nvarchar(50) NULL,
+    [intSyncStatus] int NULL DEFAULT 0,
+    [strErrorMessage] nvarchar(max) NULL,
+    [dteCreated] datetime NULL
+)
+GO
+
+-- The drawer session a POS document or receipt went into; the receipt a bank deposit took in
+ALTER TABLE [dbo].[tblPOSDrsDT] ADD [uidSessionID] uniqueidentifier NULL
+GO
+
+ALTER TABLE [dbo].[tblDepositsCK] ADD [lngCustPayID] bigint NULL
+GO
+
+-- ===================== Department reports (010 DAL.Reports/ListingGL/GLTrial/GLGenerals/BudgetRpt/29, 001 ucRptList*Dept, ucRptGLGeneralDpt) =====================
+-- Fills the caller's #a (accounts), #ad (department opening balances) and #j (postings) from the
+-- current, previous (@optPreviousYear_IsChecked) or a history year (@optHistoryYear_IsChecked,
+-- @SQuidYearID); the department reports below start from these.
+CREATE PROCEDURE [dbo].[prRptYearLedger]
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [strDesc], ISNULL([intAccType], 0), ISNULL([intGroupCode], 0), ISNULL([intAccClass], 0), ISNULL([decOpenBalance], 0) FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID;
+        INSERT INTO #ad SELECT [intGLNumber], [intDept], ISNULL([decOpenBalance], 0) FROM [dbo].[tblAccountsDeptHist] WHERE [uidYearID] = @SQuidYearID;
+        INSERT INTO #j SELECT j.[lngJourID], j.[dteJournalDate], j.[strSource], ISNULL(e.[strComment], j.[strComment]), e.[intGLNumber], ISNULL(e.[intDept], 0), ISNULL(e.[decAmount], 0)
+        FROM [dbo].[tblJournalEntHist] e INNER JOIN [dbo].[tblJournalHist] j ON j.[lngJourID] = e.[lngJourID] AND j.[uidYearID] = e.[uidYearID] WHERE e.[uidYearID] = @SQuidYearID;
+    END
+    ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [strDesc], ISNULL([intAccType], 0), ISNULL([intGroupCode], 0), ISNULL([intAccClass], 0), ISNULL([decOpenBalance], 0) FROM [dbo].[tblAccountsLY];
+        INSERT INTO #ad SELECT [intGLNumber], [intDept], ISNULL([decOpenBalance], 0) FROM [dbo].[tblAccountsDeptLY];
+        INSERT INTO #j SELECT j.[lngJourID], j.[dteJournalDate], j.[strSource], ISNULL(e.[strComment], j.[strComment]), e.[intGLNumber], ISNULL(e.[intDept], 0), ISNULL(e.[decAmount], 0)
+        FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID];
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #a SELECT [intGLNumber], [strDesc], ISNULL([intAccType], 0), ISNULL([intGroupCode], 0), ISNULL([intAccClass], 0), ISNULL([decOpenBalance], 0) FROM [dbo].[tblAccounts];
+        INSERT INTO #ad SELECT [intGLNumber], [intDept], ISNULL([decOpenBalance], 0) FROM [dbo].[tblAccountsDept];
+        INSERT INTO #j SELECT j.[lngJourID], j.[dteJournalDate], j.[strSource], ISNULL(e.[strComment], j.[strComment]), e.[intGLNumber], ISNULL(e.[intDept], 0), ISNULL(e.[decAmount], 0)
+        FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID];
+    END
+END
+GO
+
+-- Balance sheet by department, heading rows read by position: account, description, type,
+-- group, opening balance, the departments' opening balance, class, department (0 the account's
+-- row, then one row per department of the list @SQDept, "1, 2").
+CREATE PROCEDURE [dbo].[SPRptListBalSheetDeptLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQDept nvarchar(max) = NULL,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [decDeptOpenBalance], [intAccClass], [intDept]
+    FROM (SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], a.[intGroupCode], CAST(a.[decOpenBalance] AS decimal(19,4)) AS [decOpenBalance],
+              CAST(0 AS decimal(19,4)) AS [decDeptOpenBalance], a.[intAccClass], 0 AS [intDept]
+          FROM #a a WHERE a.[intAccType] < 4
+          UNION ALL
+          SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], a.[intGroupCode], CAST(0 AS decimal(19,4)), CAST(d.[decOpenBalance] AS decimal(19,4)), a.[intAccClass], d.[intDept]
+          FROM #a a INNER JOIN #ad d ON d.[intGLNumber] = a.[intGLNumber]
+          WHERE a.[intAccType] < 4 AND CAST(d.[intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))) r
+    ORDER BY [intAccType], [intAccClass], [intGLNumber], [intDept];
+END
+GO
+
+-- The current earnings as at the date for the whole company (as SPRptBalSheetLoadQuery_1_2).
+CREATE PROCEDURE [dbo].[SPRptListBalSheetDeptLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptBalSheetLoadQuery_1_2] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear_IsChecked,
+        @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQAsAtDate = @SQAsAtDate, @SQuidYearID = @SQuidYearID,
+        @SQintoAccountLegendRev_GLNumberFrom = @SQintoAccountLegendRev_GLNumberFrom, @SQintoAccountLegendRev_GLNumberTo = @SQintoAccountLegendRev_GLNumberTo,
+        @SQintoAccountLegendExp_GLNumberFrom = @SQintoAccountLegendExp_GLNumberFrom, @SQintoAccountLegendExp_GLNumberTo = @SQintoAccountLegendExp_GLNumberTo;
+END
+GO
+
+-- The current earnings of the departments of the list as at the date, read by position:
+-- revenue postings, expense postings, revenue opening balances, expense opening balances.
+CREATE PROCEDURE [dbo].[SPRptListBalSheetDeptLoadQuery_3]
+    @SQDept nvarchar(max) = NULL,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQintoAccountLegendExp_GLNumberFrom int,
+    @SQintoAccountLegendRev_GLNumberTo int,
+    @SQintoAccountLegendRev_GLNumberFrom int,
+    @SQintoAccountLegendExp_GLNumberTo int,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @len int = ISNULL((SELECT TOP 1 [intSeg1Length] FROM [dbo].[tblGLSegmentFormatSetup]), 0);
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    DELETE FROM #ad WHERE CAST([intDept] AS nvarchar(20)) NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','));
+    DELETE FROM #j WHERE [dteJournalDate] > @SQAsAtDate OR CAST([intDept] AS nvarchar(20)) NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','));
+    SELECT CAST(ISNULL((SELECT SUM([decAmount]) FROM #j WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendRev_GLNumberFrom AND @SQintoAccountLegendRev_GLNumberTo), 0) AS decimal(19,4)) AS [ProfitPlus],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #j WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendExp_GLNumberFrom AND @SQintoAccountLegendExp_GLNumberTo), 0) AS decimal(19,4)) AS [ProfitMinus],
+        CAST(ISNULL((SELECT SUM([decOpenBalance]) FROM #ad WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendRev_GLNumberFrom AND @SQintoAccountLegendRev_GLNumberTo), 0) AS decimal(19,4)) AS [AccumPlus],
+        CAST(ISNULL((SELECT SUM([decOpenBalance]) FROM #ad WHERE CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintoAccountLegendExp_GLNumberFrom AND @SQintoAccountLegendExp_GLNumberTo), 0) AS decimal(19,4)) AS [AccumMinus];
+END
+GO
+
+-- What was posted to each account and department of the list up to the date: account, amount, department.
+CREATE PROCEDURE [dbo].[SPRptListBalSheetDeptLoadQuery_4]
+    @SQDept nvarchar(max) = NULL,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT [intGLNumber], CAST(SUM([decAmount]) AS decimal(19,4)) AS [decAmount], [intDept]
+    FROM #j
+    WHERE [dteJournalDate] <= @SQAsAtDate AND CAST([intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))
+    GROUP BY [intGLNumber], [intDept]
+    ORDER BY [intGLNumber], [intDept];
+END
+GO
+
+-- What was posted to each account in all up to the date: account, amount, department 0.
+CREATE PROCEDURE [dbo].[SPRptListBalSheetDeptLoadQuery_5]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQAsAtDate datetime,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQDept nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT [intGLNumber], CAST(SUM([decAmount]) AS decimal(19,4)) AS [decAmount], 0 AS [intDept]
+    FROM #j WHERE [dteJournalDate] <= @SQAsAtDate
+    GROUP BY [intGLNumber]
+    ORDER BY [intGLNumber];
+END
+GO
+
+-- Income statement by department: the income statement accounts read by position (account,
+-- description, type, group, opening balance of the departments of the list, class, group sequence).
+CREATE PROCEDURE [dbo].[SPRptListIncomeDeptLoadQuery_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQDept nvarchar(max) = NULL,
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @OperatingRevenue int, @Expense int, @intOINum int
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], a.[intGroupCode],
+        CAST(ISNULL((SELECT SUM(d.[decOpenBalance]) FROM #ad d WHERE d.[intGLNumber] = a.[intGLNumber]
+                     AND CAST(d.[intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))), 0) AS decimal(19,4)) AS [decOpenBalance],
+        a.[intAccClass],
+        CASE WHEN a.[intAccClass] = @CostOfGoodsSold THEN 1 WHEN a.[intAccClass] = @InterestExpense THEN 4 WHEN a.[intAccClass] = @IncomeTaxExpense THEN 5
+             WHEN a.[intAccType] = @Revenue AND a.[intAccClass] = @OperatingRevenue THEN 0 WHEN a.[intAccType] = @Revenue THEN @intOINum
+             WHEN a.[intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+    FROM #a a WHERE a.[intAccType] >= @Revenue
+    ORDER BY [GroupSeq], a.[intAccType], a.[intAccClass], a.[intGLNumber];
+END
+GO
+
+-- What the departments of the list posted to each account between the dates: account, amount, class.
+CREATE PROCEDURE [dbo].[SPRptListIncomeDeptLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQDept nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT j.[intGLNumber], CAST(SUM(j.[decAmount]) AS decimal(19,4)) AS [decAmount], MAX(a.[intAccClass]) AS [intAccClass]
+    FROM #j j INNER JOIN #a a ON a.[intGLNumber] = j.[intGLNumber]
+    WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish
+      AND CAST(j.[intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))
+    GROUP BY j.[intGLNumber];
+END
+GO
+
+-- Income statement across departments: each income statement account with each department that
+-- carries it, read by position: account, department, description, type, opening balance.
+CREATE PROCEDURE [dbo].[SPRptListIncomeDeptCLoadQuery_1]
+    @SQuidYearID uniqueidentifier = NULL,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT a.[intGLNumber], d.[intDept], a.[strDesc], a.[intAccType], CAST(d.[decOpenBalance] AS decimal(19,4)) AS [decOpenBalance]
+    FROM #a a INNER JOIN #ad d ON d.[intGLNumber] = a.[intGLNumber]
+    WHERE a.[intAccType] >= 4
+    ORDER BY a.[intAccType], a.[intGLNumber], d.[intDept];
+END
+GO
+
+-- What each department posted to each account between the dates: account, department, amount.
+CREATE PROCEDURE [dbo].[SPRptListIncomeDeptCLoadQuery_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQStart datetime,
+    @SQFinish datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT [intGLNumber], [intDept], CAST(SUM([decAmount]) AS decimal(19,4)) AS [decAmount]
+    FROM #j WHERE [dteJournalDate] >= @SQStart AND [dteJournalDate] <= @SQFinish
+    GROUP BY [intGLNumber], [intDept]
+    ORDER BY [intGLNumber], [intDept];
+END
+GO
+
+-- The departments the income statement accounts are kept in: department, description.
+CREATE PROCEDURE [dbo].[SPRptListIncomeDeptCLoadQuery_3]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT DISTINCT d.[intDept], t.[strDesc]
+    FROM #ad d INNER JOIN #a a ON a.[intGLNumber] = d.[intGLNumber] LEFT JOIN [dbo].[tblDepartments] t ON t.[intDept] = d.[intDept]
+    WHERE a.[intAccType] >= 4
+    ORDER BY d.[intDept];
+END
+GO
+
+-- Trial balance by department as at the date (amounts divided by @decExchange), read by
+-- position: account, description, unadjusted debits and credits, adjustments (debits, credits),
+-- debits, credits, type, department, department description, balance, account-department.
+CREATE PROCEDURE [dbo].[SPRptListTrialBalDept_LoadQuery_1]
+    @SQDept nvarchar(max) = NULL,
+    @SQuidYearID uniqueidentifier = NULL,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @dteAsAtDate datetime,
+    @decExchange decimal(19,6) = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    IF ISNULL(@decExchange, 0) = 0 SET @decExchange = 1;
+    CREATE TABLE #b ([intGLNumber] nvarchar(50), [intDept] int, [decBalance] decimal(19,4));
+    INSERT INTO #b
+    SELECT d.[intGLNumber], d.[intDept], (d.[decOpenBalance] + ISNULL((SELECT SUM(j.[decAmount]) FROM #j j WHERE j.[intGLNumber] = d.[intGLNumber] AND j.[intDept] = d.[intDept] AND j.[dteJournalDate] <= @dteAsAtDate), 0)) / @decExchange
+    FROM #ad d
+    WHERE CAST(d.[intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','));
+    SELECT a.[intGLNumber], a.[strDesc],
+        CAST(CASE WHEN b.[decBalance] > 0 THEN b.[decBalance] ELSE 0 END AS decimal(19,4)) AS [decUnadjDebits], CAST(CASE WHEN b.[decBalance] < 0 THEN -b.[decBalance] ELSE 0 END AS decimal(19,4)) AS [decUnadjCredits],
+        CAST(0 AS decimal(19,4)) AS [decAdjDebits], CAST(0 AS decimal(19,4)) AS [decAdjCredits],
+        CAST(CASE WHEN b.[decBalance] > 0 THEN b.[decBalance] ELSE 0 END AS decimal(19,4)) AS [decDebits], CAST(CASE WHEN b.[decBalance] < 0 THEN -b.[decBalance] ELSE 0 END AS decimal(19,4)) AS [decCredits],
+        a.[intAccType], CAST(b.[intDept] AS nvarchar(20)) AS [strDept], ISNULL(t.[strDesc], '') AS [strDeptDesc], CAST(b.[decBalance] AS decimal(19,4)) AS [decBalance],
+        a.[intGLNumber] + '-' + CAST(b.[intDept] AS nvarchar(20)) AS [strAcctDept]
+    FROM #b b INNER JOIN #a a ON a.[intGLNumber] = b.[intGLNumber] LEFT JOIN [dbo].[tblDepartments] t ON t.[intDept] = b.[intDept]
+    ORDER BY a.[intGLNumber], b.[intDept];
+END
+GO
+
+-- The accounts kept by department for the department ledger's list (of one department when
+-- @SQDept is set to 1 with @SQDeptNumber), inactive ones when asked: account, description.
+CREATE PROCEDURE [dbo].[SPRptGLGeneralDptRefreshForm_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @optChkInactive bit = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQDept bit = 0,
+    @SQDeptNumber int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT a.[intGLNumber], a.[strDesc]
+    FROM #a a
+    WHERE EXISTS (SELECT 1 FROM #ad d WHERE d.[intGLNumber] = a.[intGLNumber] AND (ISNULL(@SQDept, 0) = 0 OR d.[intDept] = @SQDeptNumber))
+      AND (ISNULL(@optChkInactive, 0) = 1 OR NOT EXISTS (SELECT 1 FROM [dbo].[tblAccounts] x WHERE x.[intGLNumber] = a.[intGLNumber] AND ISNULL(x.[bitInactive], 0) = 1))
+    ORDER BY a.[intGLNumber];
+END
+GO
+
+-- The department ledger of the accounts of the list ("acc,acc,0") for one department (0 all),
+-- amounts divided by the exchange rate; per account and department a balance-forward row (no
+-- journal) and a row per posting, read by position: account, department, description,
+-- department description, date, source, comment, journal, debits, credits, amount.
+CREATE PROCEDURE [dbo].[SPRptGLGeneralDptLoadQuery_1]
+    @SQAcct nvarchar(max),
+    @SQDept int = 0,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQStart datetime,
+    @SQEnd datetime = NULL,
+    @SQFinish datetime = NULL,
+    @SQdcnudExchange decimal(19,6) = 1,
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @optSortDate_IsChecked bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @to datetime = ISNULL(@SQFinish, @SQEnd);
+    IF ISNULL(@SQdcnudExchange, 0) = 0 SET @SQdcnudExchange = 1;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    DELETE FROM #ad WHERE [intGLNumber] NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQAcct, ',')) OR (ISNULL(@SQDept, 0) <> 0 AND [intDept] <> @SQDept);
+    SELECT [intGLNumber], [intDept], [strDesc], [strDeptDesc], [dteJournalDate], [strSource], [strComment], [strJournal], [decDebits], [decCredits], [decAmount]
+    FROM (SELECT d.[intGLNumber], d.[intDept], a.[strDesc], ISNULL(t.[strDesc], '') AS [strDeptDesc], CAST(NULL AS datetime) AS [dteJournalDate], '' AS [strSource],
+              'Balance brought forward' AS [strComment], '' AS [strJournal], CAST(0 AS decimal(19,4)) AS [decDebits], CAST(0 AS decimal(19,4)) AS [decCredits],
+              CAST((d.[decOpenBalance] + ISNULL((SELECT SUM(j.[decAmount]) FROM #j j WHERE j.[intGLNumber] = d.[intGLNumber] AND j.[intDept] = d.[intDept] AND j.[dteJournalDate] < @SQStart), 0)) / @SQdcnudExchange AS decimal(19,4)) AS [decAmount],
+              0 AS [intSeq], CAST(0 AS bigint) AS [lngJourID]
+          FROM #ad d INNER JOIN #a a ON a.[intGLNumber] = d.[intGLNumber] LEFT JOIN [dbo].[tblDepartments] t ON t.[intDept] = d.[intDept]
+          UNION ALL
+          SELECT j.[intGLNumber], j.[intDept], a.[strDesc], ISNULL(t.[strDesc], ''), j.[dteJournalDate], ISNULL(j.[strSource], ''), ISNULL(j.[strComment], ''), CAST(j.[lngJourID] AS nvarchar(20)),
+              CAST(CASE WHEN j.[decAmount] > 0 THEN j.[decAmount] / @SQdcnudExchange ELSE 0 END AS decimal(19,4)), CAST(CASE WHEN j.[decAmount] < 0 THEN -j.[decAmount] / @SQdcnudExchange ELSE 0 END AS decimal(19,4)),
+              CAST(j.[decAmount] / @SQdcnudExchange AS decimal(19,4)), 1, j.[lngJourID]
+          FROM #j j INNER JOIN #ad d ON d.[intGLNumber] = j.[intGLNumber] AND d.[intDept] = j.[intDept] INNER JOIN #a a ON a.[intGLNumber] = j.[intGLNumber]
+          LEFT JOIN [dbo].[tblDepartments] t ON t.[intDept] = j.[intDept]
+          WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @to) r
+    ORDER BY [intGLNumber], [intDept], [intSeq], CASE WHEN ISNULL(@optSortDate_IsChecked, 0) = 1 THEN [dteJournalDate] END, [lngJourID];
+END
+GO
+
+-- One page (@SQGroupNumber, 100 rows each) of the postings of an account and department of a
+-- year (@SQYear 0 current, 1 previous, 2 history) from the start date on whose comment holds the
+-- description, as text: account, department, journal, date, source, comment, debits, credits,
+-- amount, balance after the posting, year.
+CREATE PROCEDURE [dbo].[SPRptGLGeneralDptLoadQuery_2]
+    @SQAcct nvarchar(50),
+    @SQDept nvarchar(20),
+    @SQYear int = 0,
+    @SQStart datetime,
+    @SQDescription nvarchar(255) = NULL,
+    @SQuidYearID uniqueidentifier = NULL,
+    @SQEnd datetime = NULL,
+    @SQExchange decimal(19,6) = 1,
+    @SQGroupNumber int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @prev bit = CASE WHEN @SQYear = 1 THEN 1 ELSE 0 END, @hist bit = CASE WHEN @SQYear = 2 THEN 1 ELSE 0 END;
+    IF ISNULL(@SQExchange, 0) = 0 SET @SQExchange = 1;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @prev, @optHistoryYear_IsChecked = @hist, @SQuidYearID = @SQuidYearID;
+    SELECT [intGLNumber], [intDept], [lngJourID], [dteJournalDate], [strSource], [strComment], [decDebits], [decCredits], [decAmount], [decBalance], [intYear]
+    FROM (SELECT j.[intGLNumber], CAST(j.[intDept] AS nvarchar(20)) AS [intDept], CAST(j.[lngJourID] AS nvarchar(20)) AS [lngJourID], CONVERT(nvarchar(10), j.[dteJournalDate], 120) AS [dteJournalDate],
+              ISNULL(j.[strSource], '') AS [strSource], ISNULL(j.[strComment], '') AS [strComment],
+              CAST(CAST(CASE WHEN j.[decAmount] > 0 THEN j.[decAmount] / @SQExchange ELSE 0 END AS decimal(19,2)) AS nvarchar(30)) AS [decDebits],
+              CAST(CAST(CASE WHEN j.[decAmount] < 0 THEN -j.[decAmount] / @SQExchange ELSE 0 END AS decimal(19,2)) AS nvarchar(30)) AS [decCredits],
+              CAST(CAST(j.[decAmount] / @SQExchange AS decimal(19,2)) AS nvarchar(30)) AS [decAmount],
+              CAST(CAST((ISNULL((SELECT SUM(d.[decOpenBalance]) FROM #ad d WHERE d.[intGLNumber] = j.[intGLNumber] AND d.[intDept] = j.[intDept]), 0)
+                  + (SELECT SUM(k.[decAmount]) FROM #j k WHERE k.[intGLNumber] = j.[intGLNumber] AND k.[intDept] = j.[intDept] AND (k.[dteJournalDate] < j.[dteJournalDate] OR (k.[dteJournalDate] = j.[dteJournalDate] AND k.[lngJourID] <= j.[lngJourID])))) / @SQExchange AS decimal(19,2)) AS nvarchar(30)) AS [decBalance],
+              CAST(@SQYear AS nvarchar(10)) AS [intYear],
+              ROW_NUMBER() OVER (ORDER BY j.[dteJournalDate], j.[lngJourID]) AS [RowNum]
+          FROM #j j
+          WHERE j.[intGLNumber] = @SQAcct AND CAST(j.[intDept] AS nvarchar(20)) = @SQDept AND j.[dteJournalDate] >= @SQStart AND (@SQEnd IS NULL OR j.[dteJournalDate] <= @SQEnd)
+            AND (ISNULL(@SQDescription, '') = '' OR j.[strComment] LIKE '%' + @SQDescription + '%')) r
+    WHERE r.[RowNum] > (ISNULL(@SQGroupNumber, 1) - 1) * 100 AND r.[RowNum] <= ISNULL(@SQGroupNumber, 1) * 100
+    ORDER BY r.[RowNum];
+END
+GO
+
+-- The POS document forms (FormsSets in 008): one form column per POS document type in tblForms and
+-- one printer column in tblFormsP; strPOSCD sits where clFormsSets reads it (tblForms 91, tblFormsP 64).
+ALTER TABLE [dbo].[tblForms] ADD [strPOSSO] nvarchar(100) NULL, [strPOSCD] nvarchar(100) NULL, [strPOSSQ] nvarchar(100) NULL, [strPOSLB] nvarchar(100) NULL, [strPOSDE] nvarchar(100) NULL, [strPOSMR] nvarchar(100) NULL, [strPOSVP] nvarchar(100) NULL, [strPOSRC] nvarchar(100) NULL, [strPOSRCCopy] nvarchar(100) NULL
+GO
+ALTER TABLE [dbo].[tblFormsP] ADD [strPOSSO] nvarchar(100) NULL, [strPOSSQ] nvarchar(100) NULL, [strPOSLB] nvarchar(100) NULL, [strPOSCD] nvarchar(100) NULL, [strPOSDE] nvarchar(100) NULL, [strPOSMR] nvarchar(100) NULL, [strPOSVP] nvarchar(100) NULL, [strPOSRC] nvarchar(100) NULL, [strPOSRCCopy] nvarchar(100) NULL
+GO
+
+CREATE TABLE [dbo].[tblPOSDrsDrop] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [uidSessionID] uniqueidentifier NOT NULL,
+    [strTenderTypeName] nvarchar(100) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL,
+    [dteDropDate] datetime NULL
+)
+GO
+
+-- ===================== Profit center reports (010 DAL.29, 001 ucRptCenter*) =====================
+-- Fills the caller's #c with the centers of this (or last) year chosen in the report: those whose
+-- level under the location path (@strSplit_0..3, @strSplit_Length parts; the top level when the
+-- location is empty) is one of the names in @strLevels ("name~name~"), with the centers below it
+-- when @chkIncLower_IsChecked, else only the center at that level. #c holds the center, the chosen
+-- name and the center's path ("a\b\c").
+CREATE PROCEDURE [dbo].[prRptCentersSelected]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @chkIncLower_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @strSplit_0 nvarchar(100) = '',
+    @strSplit_1 nvarchar(100) = '',
+    @strSplit_2 nvarchar(100) = '',
+    @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @n int = CASE WHEN ISNULL(@txtLoc_Length, 0) = 0 THEN 0 ELSE ISNULL(@strSplit_Length, 0) END;
+    CREATE TABLE #all ([uidCenterID] uniqueidentifier, [strLvl1] nvarchar(100), [strLvl2] nvarchar(100), [strLvl3] nvarchar(100), [strLvl4] nvarchar(100), [strLvl5] nvarchar(100));
+    IF ISNULL(@optCurrentYear_IsChecked, 1) = 1
+        INSERT INTO #all SELECT [uidCenterID], [strLvl1], [strLvl2], [strLvl3], [strLvl4], [strLvl5] FROM [dbo].[tblCenters];
+    ELSE
+        INSERT INTO #all SELECT [uidCenterID], [strLvl1], [strLvl2], [strLvl3], [strLvl4], [strLvl5] FROM [dbo].[tblCentersLY];
+    INSERT INTO #c
+    SELECT [uidCenterID], [strLevel], [strPath]
+    FROM (SELECT [uidCenterID],
+              CASE @n WHEN 0 THEN [strLvl1] WHEN 1 THEN [strLvl2] WHEN 2 THEN [strLvl3] WHEN 3 THEN [strLvl4] ELSE [strLvl5] END AS [strLevel],
+              CASE @n WHEN 0 THEN [strLvl2] WHEN 1 THEN [strLvl3] WHEN 2 THEN [strLvl4] WHEN 3 THEN [strLvl5] ELSE NULL END AS [strBelow],
+              ISNULL([strLvl1], '') + ISNULL('\' + [strLvl2], '') + ISNULL('\' + [strLvl3], '') + ISNULL('\' + [strLvl4], '') + ISNULL('\' + [strLvl5], '') AS [strPath],
+              [strLvl1], [strLvl2], [strLvl3], [strLvl4]
+          FROM #all) x
+    WHERE x.[strLevel] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strLevels, '~', ','), ','))
+      AND (@n < 1 OR x.[strLvl1] = @strSplit_0) AND (@n < 2 OR x.[strLvl2] = @strSplit_1)
+      AND (@n < 3 OR x.[strLvl3] = @strSplit_2) AND (@n < 4 OR x.[strLvl4] = @strSplit_3)
+      AND (ISNULL(@chkIncLower_IsChecked, 0) = 1 OR ISNULL(x.[strBelow], '') = '');
+END
+GO
+
+-- Fills the caller's #e with the center allocations of the year's journals between the dates:
+-- center, account, date, source, comment, journal, amount.
+CREATE PROCEDURE [dbo].[prRptCenterEntries]
+    @optCurrentYear_IsChecked bit = 1,
+    @SQStartDate datetime,
+    @SQFinishDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF ISNULL(@optCurrentYear_IsChecked, 1) = 1
+        INSERT INTO #e SELECT c.[uidCenterID], e.[intGLNumber], j.[dteJournalDate], j.[strSource], ISNULL(c.[strComment], ISNULL(e.[strComment], j.[strComment])), j.[lngJourID], ISNULL(c.[decAmount], 0)
+        FROM [dbo].[tblCenterEnt] c INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = c.[lngJourID]
+        INNER JOIN [dbo].[tblJournalEnt] e ON e.[lngJourID] = c.[lngJourID] AND e.[intLineNum] = c.[intLineNum]
+        WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate;
+    ELSE
+        INSERT INTO #e SELECT c.[uidCenterID], e.[intGLNumber], j.[dteJournalDate], j.[strSource], ISNULL(c.[strComment], ISNULL(e.[strComment], j.[strComment])), j.[lngJourID], ISNULL(c.[decAmount], 0)
+        FROM [dbo].[tblCenterEntLY] c INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = c.[lngJourID]
+        INNER JOIN [dbo].[tblJournalEntLY] e ON e.[lngJourID] = c.[lngJourID] AND e.[intLineNum] = c.[intLineNum]
+        WHERE j.[dteJournalDate] >= @SQStartDate AND j.[dteJournalDate] <= @SQFinishDate;
+END
+GO
+
+-- Center allocations summarised per chosen center and account, read by position: account,
+-- description, amount, center.
+CREATE PROCEDURE [dbo].[SPRptCenterAllocSetupLoadQuery_1]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @chkIncLower_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @strSplit_0 nvarchar(100) = '', @strSplit_1 nvarchar(100) = '', @strSplit_2 nvarchar(100) = '', @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #c ([uidCenterID] uniqueidentifier, [strLevel] nvarchar(100), [strPath] nvarchar(600));
+    CREATE TABLE #e ([uidCenterID] uniqueidentifier, [intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [lngJourID] bigint, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptCentersSelected] @strLevels = @strLevels, @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @chkIncLower_IsChecked = @chkIncLower_IsChecked,
+        @txtLoc_Length = @txtLoc_Length, @strSplit_Length = @strSplit_Length, @strSplit_0 = @strSplit_0, @strSplit_1 = @strSplit_1, @strSplit_2 = @strSplit_2, @strSplit_3 = @strSplit_3;
+    EXEC [dbo].[prRptCenterEntries] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+    SELECT e.[intGLNumber], MAX(a.[strDesc]) AS [strDesc], CAST(SUM(e.[decAmount]) AS decimal(19,4)) AS [decAmount], c.[strLevel]
+    FROM #e e INNER JOIN #c c ON c.[uidCenterID] = e.[uidCenterID] LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    GROUP BY c.[strLevel], e.[intGLNumber]
+    ORDER BY c.[strLevel], e.[intGLNumber];
+END
+GO
+
+-- Center allocations in detail, read by position: center, account, description, date, source,
+-- comment, journal, amount.
+CREATE PROCEDURE [dbo].[SPRptCenterAllocSetupLoadQuery_2]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @chkIncLower_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @strSplit_0 nvarchar(100) = '', @strSplit_1 nvarchar(100) = '', @strSplit_2 nvarchar(100) = '', @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #c ([uidCenterID] uniqueidentifier, [strLevel] nvarchar(100), [strPath] nvarchar(600));
+    CREATE TABLE #e ([uidCenterID] uniqueidentifier, [intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [lngJourID] bigint, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptCentersSelected] @strLevels = @strLevels, @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @chkIncLower_IsChecked = @chkIncLower_IsChecked,
+        @txtLoc_Length = @txtLoc_Length, @strSplit_Length = @strSplit_Length, @strSplit_0 = @strSplit_0, @strSplit_1 = @strSplit_1, @strSplit_2 = @strSplit_2, @strSplit_3 = @strSplit_3;
+    EXEC [dbo].[prRptCenterEntries] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+    SELECT c.[strLevel], e.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], e.[dteJournalDate], ISNULL(e.[strSource], '') AS [strSource], ISNULL(e.[strComment], '') AS [strComment],
+        e.[lngJourID], CAST(e.[decAmount] AS decimal(19,4)) AS [decAmount]
+    FROM #e e INNER JOIN #c c ON c.[uidCenterID] = e.[uidCenterID] LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    ORDER BY c.[strLevel], e.[intGLNumber], e.[dteJournalDate], e.[lngJourID];
+END
+GO
+
+-- Center income statement: per chosen center and income statement account, read by position:
+-- account, type, description, amount, center.
+CREATE PROCEDURE [dbo].[SPRptCenterIncomeSetupLoadQuery_1]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @chkIncLower_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @strSplit_0 nvarchar(100) = '', @strSplit_1 nvarchar(100) = '', @strSplit_2 nvarchar(100) = '', @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #c ([uidCenterID] uniqueidentifier, [strLevel] nvarchar(100), [strPath] nvarchar(600));
+    CREATE TABLE #e ([uidCenterID] uniqueidentifier, [intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [lngJourID] bigint, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptCentersSelected] @strLevels = @strLevels, @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @chkIncLower_IsChecked = @chkIncLower_IsChecked,
+        @txtLoc_Length = @txtLoc_Length, @strSplit_Length = @strSplit_Length, @strSplit_0 = @strSplit_0, @strSplit_1 = @strSplit_1, @strSplit_2 = @strSplit_2, @strSplit_3 = @strSplit_3;
+    EXEC [dbo].[prRptCenterEntries] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+    SELECT e.[intGLNumber], CAST(ISNULL(MAX(a.[intAccType]), 0) AS int) AS [intAccType], ISNULL(MAX(a.[strDesc]), '') AS [strDesc], CAST(SUM(e.[decAmount]) AS decimal(19,4)) AS [decAmount], c.[strLevel]
+    FROM #e e INNER JOIN #c c ON c.[uidCenterID] = e.[uidCenterID] LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    GROUP BY c.[strLevel], e.[intGLNumber]
+    ORDER BY c.[strLevel], e.[intGLNumber];
+END
+GO
+
+-- Center income statement in detail, read by position: center, type, account, description,
+-- date, source, comment, journal, amount.
+CREATE PROCEDURE [dbo].[SPRptCenterIncomeSetupLoadQuery_2]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @chkIncLower_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @strSplit_0 nvarchar(100) = '', @strSplit_1 nvarchar(100) = '', @strSplit_2 nvarchar(100) = '', @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #c ([uidCenterID] uniqueidentifier, [strLevel] nvarchar(100), [strPath] nvarchar(600));
+    CREATE TABLE #e ([uidCenterID] uniqueidentifier, [intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [lngJourID] bigint, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptCentersSelected] @strLevels = @strLevels, @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @chkIncLower_IsChecked = @chkIncLower_IsChecked,
+        @txtLoc_Length = @txtLoc_Length, @strSplit_Length = @strSplit_Length, @strSplit_0 = @strSplit_0, @strSplit_1 = @strSplit_1, @strSplit_2 = @strSplit_2, @strSplit_3 = @strSplit_3;
+    EXEC [dbo].[prRptCenterEntries] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+    SELECT c.[strLevel], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType], e.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], e.[dteJournalDate],
+        ISNULL(e.[strSource], '') AS [strSource], ISNULL(e.[strComment], '') AS [strComment], e.[lngJourID], CAST(e.[decAmount] AS decimal(19,4)) AS [decAmount]
+    FROM #e e INNER JOIN #c c ON c.[uidCenterID] = e.[uidCenterID] LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    ORDER BY c.[strLevel], e.[intGLNumber], e.[dteJournalDate], e.[lngJourID];
+END
+GO
+
+-- Center income statement by month from the year's start to the as-at date, read by position:
+-- account, description, type, year, month, amount, center.
+CREATE PROCEDURE [dbo].[SPRptCenterIncomeMultiSetLoadQuery_1]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @chkIncLower_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @SQAsAt datetime,
+    @strSplit_0 nvarchar(100) = '', @strSplit_1 nvarchar(100) = '', @strSplit_2 nvarchar(100) = '', @strSplit_3 nvarchar(100) = ''
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @from datetime = '1900-01-01';
+    CREATE TABLE #c ([uidCenterID] uniqueidentifier, [strLevel] nvarchar(100), [strPath] nvarchar(600));
+    CREATE TABLE #e ([uidCenterID] uniqueidentifier, [intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [lngJourID] bigint, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptCentersSelected] @strLevels = @strLevels, @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @chkIncLower_IsChecked = @chkIncLower_IsChecked,
+        @txtLoc_Length = @txtLoc_Length, @strSplit_Length = @strSplit_Length, @strSplit_0 = @strSplit_0, @strSplit_1 = @strSplit_1, @strSplit_2 = @strSplit_2, @strSplit_3 = @strSplit_3;
+    EXEC [dbo].[prRptCenterEntries] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @SQStartDate = @from, @SQFinishDate = @SQAsAt;
+    SELECT e.[intGLNumber], ISNULL(MAX(a.[strDesc]), '') AS [strDesc], CAST(ISNULL(MAX(a.[intAccType]), 0) AS int) AS [intAccType],
+        YEAR(e.[dteJournalDate]) AS [intYear], MONTH(e.[dteJournalDate]) AS [intMonth], CAST(SUM(e.[decAmount]) AS decimal(19,4)) AS [decAmount], c.[strLevel]
+    FROM #e e INNER JOIN #c c ON c.[uidCenterID] = e.[uidCenterID] LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber]
+    GROUP BY c.[strLevel], e.[intGLNumber], YEAR(e.[dteJournalDate]), MONTH(e.[dteJournalDate])
+    ORDER BY c.[strLevel], e.[intGLNumber], YEAR(e.[dteJournalDate]), MONTH(e.[dteJournalDate]);
+END
+GO
+
+-- Centers against their budgets: per chosen center a revenue row (0) and an expense row (1),
+-- read by position: center, 0 or 1, "Revenue" or "Expenses", the center's path, what was
+-- allocated between the dates (revenue as a positive amount), the budget of the periods
+-- @intBudPeriodStart to @intBudPeriodEnds.
+CREATE PROCEDURE [dbo].[SPRptCentersCompareSetupLoadQuery]
+    @strLevels nvarchar(max),
+    @optCurrentYear_IsChecked bit = 1,
+    @txtLoc_Length int = 0,
+    @strSplit_Length int = 0,
+    @SQStartDate datetime,
+    @SQFinishDate datetime,
+    @strSplit_0 nvarchar(100) = '', @strSplit_1 nvarchar(100) = '', @strSplit_2 nvarchar(100) = '', @strSplit_3 nvarchar(100) = '',
+    @intBudPeriodStart int = 1,
+    @intBudPeriodEnds int = 12
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #c ([uidCenterID] uniqueidentifier, [strLevel] nvarchar(100), [strPath] nvarchar(600));
+    CREATE TABLE #e ([uidCenterID] uniqueidentifier, [intGLNumber] nvarchar(50), [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [lngJourID] bigint, [decAmount] decimal(19,4));
+    CREATE TABLE #b ([uidCenterID] uniqueidentifier, [decBudgetR] decimal(19,4), [decBudgetE] decimal(19,4));
+    EXEC [dbo].[prRptCentersSelected] @strLevels = @strLevels, @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @chkIncLower_IsChecked = 1,
+        @txtLoc_Length = @txtLoc_Length, @strSplit_Length = @strSplit_Length, @strSplit_0 = @strSplit_0, @strSplit_1 = @strSplit_1, @strSplit_2 = @strSplit_2, @strSplit_3 = @strSplit_3;
+    EXEC [dbo].[prRptCenterEntries] @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @SQStartDate = @SQStartDate, @SQFinishDate = @SQFinishDate;
+    INSERT INTO #b
+    SELECT t.[uidCenterID],
+        (CASE WHEN @intBudPeriodStart <= 1 AND @intBudPeriodEnds >= 1 THEN ISNULL(t.[decPeriod1R], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 2 AND @intBudPeriodEnds >= 2 THEN ISNULL(t.[decPeriod2R], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 3 AND @intBudPeriodEnds >= 3 THEN ISNULL(t.[decPeriod3R], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 4 AND @intBudPeriodEnds >= 4 THEN ISNULL(t.[decPeriod4R], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 5 AND @intBudPeriodEnds >= 5 THEN ISNULL(t.[decPeriod5R], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 6 AND @intBudPeriodEnds >= 6 THEN ISNULL(t.[decPeriod6R], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 7 AND @intBudPeriodEnds >= 7 THEN ISNULL(t.[decPeriod7R], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 8 AND @intBudPeriodEnds >= 8 THEN ISNULL(t.[decPeriod8R], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 9 AND @intBudPeriodEnds >= 9 THEN ISNULL(t.[decPeriod9R], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 10 AND @intBudPeriodEnds >= 10 THEN ISNULL(t.[decPeriod10R], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 11 AND @intBudPeriodEnds >= 11 THEN ISNULL(t.[decPeriod11R], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 12 AND @intBudPeriodEnds >= 12 THEN ISNULL(t.[decPeriod12R], 0) ELSE 0 END),
+        (CASE WHEN @intBudPeriodStart <= 1 AND @intBudPeriodEnds >= 1 THEN ISNULL(t.[decPeriod1E], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 2 AND @intBudPeriodEnds >= 2 THEN ISNULL(t.[decPeriod2E], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 3 AND @intBudPeriodEnds >= 3 THEN ISNULL(t.[decPeriod3E], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 4 AND @intBudPeriodEnds >= 4 THEN ISNULL(t.[decPeriod4E], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 5 AND @intBudPeriodEnds >= 5 THEN ISNULL(t.[decPeriod5E], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 6 AND @intBudPeriodEnds >= 6 THEN ISNULL(t.[decPeriod6E], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 7 AND @intBudPeriodEnds >= 7 THEN ISNULL(t.[decPeriod7E], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 8 AND @intBudPeriodEnds >= 8 THEN ISNULL(t.[decPeriod8E], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 9 AND @intBudPeriodEnds >= 9 THEN ISNULL(t.[decPeriod9E], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 10 AND @intBudPeriodEnds >= 10 THEN ISNULL(t.[decPeriod10E], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 11 AND @intBudPeriodEnds >= 11 THEN ISNULL(t.[decPeriod11E], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 12 AND @intBudPeriodEnds >= 12 THEN ISNULL(t.[decPeriod12E], 0) ELSE 0 END)
+    FROM [dbo].[tblCenters] t WHERE t.[uidCenterID] IN (SELECT [uidCenterID] FROM #c) AND ISNULL(@optCurrentYear_IsChecked, 1) = 1;
+    INSERT INTO #b
+    SELECT t.[uidCenterID],
+        ISNULL(t.[decPeriod1R], 0) + ISNULL(t.[decPeriod2R], 0) + ISNULL(t.[decPeriod3R], 0) + ISNULL(t.[decPeriod4R], 0) + ISNULL(t.[decPeriod5R], 0) + ISNULL(t.[decPeriod6R], 0)
+        + ISNULL(t.[decPeriod7R], 0) + ISNULL(t.[decPeriod8R], 0) + ISNULL(t.[decPeriod9R], 0) + ISNULL(t.[decPeriod10R], 0) + ISNULL(t.[decPeriod11R], 0) + ISNULL(t.[decPeriod12R], 0),
+        ISNULL(t.[decPeriod1E], 0) + ISNULL(t.[decPeriod2E], 0) + ISNULL(t.[decPeriod3E], 0) + ISNULL(t.[decPeriod4E], 0) + ISNULL(t.[decPeriod5E], 0) + ISNULL(t.[decPeriod6E], 0)
+        + ISNULL(t.[decPeriod7E], 0) + ISNULL(t.[decPeriod8E], 0) + ISNULL(t.[decPeriod9E], 0) + ISNULL(t.[decPeriod10E], 0) + ISNULL(t.[decPeriod11E], 0) + ISNULL(t.[decPeriod12E], 0)
+    FROM [dbo].[tblCentersLY] t WHERE t.[uidCenterID] IN (SELECT [uidCenterID] FROM #c) AND ISNULL(@optCurrentYear_IsChecked, 1) = 0;
+    SELECT c.[strLevel], 0 AS [intSection], CAST('Revenue' AS nvarchar(20)) AS [strSection], c.[strPath],
+        CAST(-ISNULL((SELECT SUM(e.[decAmount]) FROM #e e INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber] WHERE e.[uidCenterID] = c.[uidCenterID] AND a.[intAccType] = 4), 0) AS decimal(19,4)) AS [decActual],
+        CAST(ISNULL((SELECT SUM(b.[decBudgetR]) FROM #b b WHERE b.[uidCenterID] = c.[uidCenterID]), 0) AS decimal(19,4)) AS [decBudget]
+    FROM #c c
+    UNION ALL
+    SELECT c.[strLevel], 1, 'Expenses', c.[strPath],
+        CAST(ISNULL((SELECT SUM(e.[decAmount]) FROM #e e INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = e.[intGLNumber] WHERE e.[uidCenterID] = c.[uidCenterID] AND a.[intAccType] > 4), 0) AS decimal(19,4)),
+        CAST(ISNULL((SELECT SUM(b.[decBudgetE]) FROM #b b WHERE b.[uidCenterID] = c.[uidCenterID]), 0) AS decimal(19,4))
+    FROM #c c
+    ORDER BY 1, 2;
+END
+GO
+
+-- Journal lines on revenue or expense accounts (first segment in the ranges) between the dates
+-- that are not fully allocated to centers, read by position: account, journal, date, source, comment.
+CREATE PROCEDURE [dbo].[SPRptCenterMisAllocSetupLoadQuery_1]
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQintGLNumberFromRev int,
+    @SQintGLNumberToRev int,
+    @SQintGLNumberFromExp int,
+    @SQintGLNumberToExp int,
+    @SQCurrentYear_IsChecked bit = 1,
+    @SQPreviousYear_IsChecked bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @len int = ISNULL((SELECT TOP 1 [intSeg1Length] FROM [dbo].[tblGLSegmentFormatSetup]), 0);
+    CREATE TABLE #l ([intGLNumber] nvarchar(50), [lngJourID] bigint, [intLineNum] int, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [decAmount] decimal(19,4), [decAllocated] decimal(19,4));
+    IF ISNULL(@SQPreviousYear_IsChecked, 0) = 1
+        INSERT INTO #l SELECT e.[intGLNumber], e.[lngJourID], e.[intLineNum], j.[dteJournalDate], j.[strSource], ISNULL(e.[strComment], j.[strComment]), ISNULL(e.[decAmount], 0),
+            ISNULL((SELECT SUM(c.[decAmount]) FROM [dbo].[tblCenterEntLY] c WHERE c.[lngJourID] = e.[lngJourID] AND c.[intLineNum] = e.[intLineNum]), 0)
+        FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQEnd;
+    ELSE
+        INSERT INTO #l SELECT e.[intGLNumber], e.[lngJourID], e.[intLineNum], j.[dteJournalDate], j.[strSource], ISNULL(e.[strComment], j.[strComment]), ISNULL(e.[decAmount], 0),
+            ISNULL((SELECT SUM(c.[decAmount]) FROM [dbo].[tblCenterEnt] c WHERE c.[lngJourID] = e.[lngJourID] AND c.[intLineNum] = e.[intLineNum]), 0)
+        FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQEnd;
+    SELECT [intGLNumber], [lngJourID], [dteJournalDate], ISNULL([strSource], '') AS [strSource], ISNULL([strComment], '') AS [strComment]
+    FROM #l
+    WHERE [decAmount] <> [decAllocated]
+      AND (CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintGLNumberFromRev AND @SQintGLNumberToRev
+           OR CAST(CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS int) BETWEEN @SQintGLNumberFromExp AND @SQintGLNumberToExp)
+    ORDER BY [dteJournalDate], [lngJourID], [intGLNumber];
+END
+GO
+
+-- ===================== Income comparison and by month, segment codes, tax lists (010 DAL.24/25, 001 ucRptIncomeCompSetup / ucRptIncomeMulti) =====================
+-- The income statement accounts of the two years compared, read by position: account,
+-- description, type, group, opening balance in year 1, opening balance in year 2, class, group
+-- sequence (as SPRptIncomeLoadQuery_1_1 gives it).
+CREATE PROCEDURE [dbo].[SPRptIncomeCompSetupLoadQuery_1_1]
+    @optCurrentYear1_IsChecked bit = 1,
+    @optCurrentYear2_IsChecked bit = 0,
+    @optPreviousYear1_IsChecked bit = 0,
+    @optPreviousYear2_IsChecked bit = 1,
+    @optHistoryYear1_IsChecked bit = 0,
+    @optHistoryYear2_IsChecked bit = 0,
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @Expense int, @OperatingRevenue int, @intOINum int,
+    @SQuidYearID1 uniqueidentifier = NULL,
+    @SQuidYearID2 uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a1 ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [decOpenBalance] decimal(19,4), [intAccClass] int);
+    CREATE TABLE #a2 ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [decOpenBalance] decimal(19,4), [intAccClass] int);
+    IF ISNULL(@optHistoryYear1_IsChecked, 0) = 1
+        INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsHist] WHERE [intAccType] >= @Revenue AND [uidYearID] = @SQuidYearID1;
+    ELSE IF ISNULL(@optPreviousYear1_IsChecked, 0) = 1
+        INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsLY] WHERE [intAccType] >= @Revenue;
+    ELSE
+        INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccounts] WHERE [intAccType] >= @Revenue;
+    IF ISNULL(@optHistoryYear2_IsChecked, 0) = 1
+        INSERT INTO #a2 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsHist] WHERE [intAccType] >= @Revenue AND [uidYearID] = @SQuidYearID2;
+    ELSE IF ISNULL(@optPreviousYear2_IsChecked, 0) = 1
+        INSERT INTO #a2 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccountsLY] WHERE [intAccType] >= @Revenue;
+    ELSE
+        INSERT INTO #a2 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], [decOpenBalance], [intAccClass] FROM [dbo].[tblAccounts] WHERE [intAccType] >= @Revenue;
+    INSERT INTO #a1 SELECT [intGLNumber], [strDesc], [intAccType], [intGroupCode], 0, [intAccClass] FROM #a2 WHERE [intGLNumber] NOT IN (SELECT [intGLNumber] FROM #a1);
+    SELECT a.[intGLNumber], a.[strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType], CAST(ISNULL(a.[intGroupCode], 0) AS int) AS [intGroupCode],
+        CAST(ISNULL(a.[decOpenBalance], 0) AS decimal(19,4)) AS [decOpenBalance1],
+        CAST(ISNULL((SELECT SUM(b.[decOpenBalance]) FROM #a2 b WHERE b.[intGLNumber] = a.[intGLNumber]), 0) AS decimal(19,4)) AS [decOpenBalance2],
+        CAST(ISNULL(a.[intAccClass], 0) AS int) AS [intAccClass],
+        CASE WHEN a.[intAccClass] = @CostOfGoodsSold THEN 1 WHEN a.[intAccClass] = @InterestExpense THEN 4 WHEN a.[intAccClass] = @IncomeTaxExpense THEN 5
+             WHEN a.[intAccType] = @Revenue AND a.[intAccClass] = @OperatingRevenue THEN 0 WHEN a.[intAccType] = @Revenue THEN @intOINum
+             WHEN a.[intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq]
+    FROM #a1 a
+    ORDER BY [GroupSeq], a.[intAccType], a.[intAccClass], a.[intGLNumber];
+END
+GO
+
+-- What was posted to each account of one of the compared years between the dates.
+CREATE PROCEDURE [dbo].[SPRptIncomeCompSetupLoadQuery_1_2]
+    @optCurrentYear1_IsChecked bit = 1,
+    @optPreviousYear1_IsChecked bit = 0,
+    @optHistoryYear1_IsChecked bit = 0,
+    @SQStart datetime,
+    @SQFinish datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPRptIncomeLoadQuery_1_2] @optCurrentYear_IsChecked = @optCurrentYear1_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear1_IsChecked,
+        @optHistoryYear_IsChecked = @optHistoryYear1_IsChecked, @SQStart = @SQStart, @SQFinish = @SQFinish, @SQuidYearID = @SQuidYearID;
+END
+GO
+
+-- The income statement by month between the dates, read by position: account, description,
+-- type, year, month, amount, class.
+CREATE PROCEDURE [dbo].[SPRptIncomeMultiLoadQuery_1_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQStartAt datetime,
+    @SQEndAt datetime,
+    @SQStart datetime = NULL,
+    @SQFinish datetime = NULL,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], YEAR(j.[dteJournalDate]) AS [intYear], MONTH(j.[dteJournalDate]) AS [intMonth],
+        CAST(SUM(j.[decAmount]) AS decimal(19,4)) AS [decAmount], a.[intAccClass]
+    FROM #j j INNER JOIN #a a ON a.[intGLNumber] = j.[intGLNumber]
+    WHERE a.[intAccType] >= 4 AND j.[dteJournalDate] >= @SQStartAt AND j.[dteJournalDate] <= @SQEndAt
+    GROUP BY a.[intGLNumber], a.[strDesc], a.[intAccType], a.[intAccClass], YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY a.[intGLNumber], YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+-- The months between the dates with what was posted to the income statement in each, read by
+-- position: amount, postings, year, month.
+CREATE PROCEDURE [dbo].[SPRptIncomeMultiLoadQuery_1_2]
+    @optCurrentYear_IsChecked bit = 1,
+    @optPreviousYear_IsChecked bit = 0,
+    @optHistoryYear_IsChecked bit = 0,
+    @SQStartAt datetime,
+    @SQEndAt datetime,
+    @SQuidYearID uniqueidentifier = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
+    SELECT CAST(SUM(j.[decAmount]) AS decimal(19,4)) AS [decAmount], CAST(COUNT(*) AS int) AS [intPostings], YEAR(j.[dteJournalDate]) AS [intYear], MONTH(j.[dteJournalDate]) AS [intMonth]
+    FROM #j j INNER JOIN #a a ON a.[intGLNumber] = j.[intGLNumber]
+    WHERE a.[intAccType] >= 4 AND j.[dteJournalDate] >= @SQStartAt AND j.[dteJournalDate] <= @SQEndAt
+    GROUP BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate])
+    ORDER BY YEAR(j.[dteJournalDate]), MONTH(j.[dteJournalDate]);
+END
+GO
+
+-- The account segment codes for the reports' segment filter: code, description, segment.
+CREATE PROCEDURE [dbo].[SPRptLoadQuerySegmentData]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL([strCode], '') AS [strCode], ISNULL([strDescription], '') AS [strDescription], CAST(ISNULL([intSegmentId], 0) AS int) AS [intSegmentId]
+    FROM [dbo].[tblGLSegmentSetup]
+    ORDER BY [intSegmentId], [strCode];
+END
+GO
+
+-- The tax codes of the list @inquery2 (all when empty) whose description holds @inquery3.
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_2]
+    @inquery2 nvarchar(max) = NULL,
+    @inquery3 nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strTaxCode], [strDescription] FROM [dbo].[tblTaxCodes]
+    WHERE (ISNULL(@inquery2, '') = '' OR [strTaxCode] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@inquery2, '''', ''), ',')))
+      AND (ISNULL(@inquery3, '') = '' OR [strDescription] LIKE '%' + @inquery3 + '%')
+    ORDER BY [strTaxCode];
+END
+GO
+
+-- The taxes (names and rates) of the tax codes of the list @inquery4 (all when empty), of the
+-- names of the list @inquery5 (all when empty).
+CREATE PROCEDURE [dbo].[SPRptTaxesLoadQuery_6]
+    @inquery4 nvarchar(max) = NULL,
+    @inquery5 nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strTaxCode], [strTaxName], CAST(ISNULL([decRate], 0) AS decimal(19,4)) AS [decRate], CAST(ISNULL([bitIncluded], 0) AS bit) AS [bitIncluded]
+    FROM [dbo].[tblTaxCodeExt]
+    WHERE (ISNULL(@inquery4, '') = '' OR [strTaxCode] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@inquery4, '''', ''), ',')))
+      AND (ISNULL(@inquery5, '') = '' OR [strTaxName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@inquery5, '''', ''), ',')))
+    ORDER BY [strTaxCode], [strTaxName];
+END
+GO
+
+-- ===================== Department budgets (010 DAL.BudgetRpt/29, 001 ucRptListBudgetIncomeDept / ucRptListBudgetsDept) =====================
+-- The income statement accounts kept in the departments of the list (tables read by position):
+-- 1) account, description, type, group, opening balance of those departments, class, group
+-- sequence, budget name (none); 2) what those departments posted between the dates: account,
+-- amount, type.
+CREATE PROCEDURE [dbo].[SPRptListBudgetIncomeDeptLoadQuery_1]
+    @SQDept nvarchar(max) = NULL,
+    @optCurrentYear_IsChecked bit = 1,
+    @CostOfGoodsSold int, @InterestExpense int, @IncomeTaxExpense int, @Revenue int, @OperatingRevenue int, @intOINum int, @Expense int,
+    @SQStart datetime,
+    @SQFinish datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @prev bit = CASE WHEN ISNULL(@optCurrentYear_IsChecked, 1) = 1 THEN 0 ELSE 1 END;
+    CREATE TABLE #a ([intGLNumber] nvarchar(50), [strDesc] nvarchar(255), [intAccType] int, [intGroupCode] int, [intAccClass] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
+    CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
+    EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @prev;
+    DELETE FROM #ad WHERE CAST([intDept] AS nvarchar(20)) NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','));
+    SELECT a.[intGLNumber], a.[strDesc], a.[intAccType], a.[intGroupCode],
+        CAST(ISNULL((SELECT SUM(d.[decOpenBalance]) FROM #ad d WHERE d.[intGLNumber] = a.[intGLNumber]), 0) AS decimal(19,4)) AS [decOpenBalance], a.[intAccClass],
+        CASE WHEN a.[intAccClass] = @CostOfGoodsSold THEN 1 WHEN a.[intAccClass] = @InterestExpense THEN 4 WHEN a.[intAccClass] = @IncomeTaxExpense THEN 5
+             WHEN a.[intAccType] = @Revenue AND a.[intAccClass] = @OperatingRevenue THEN 0 WHEN a.[intAccType] = @Revenue THEN @intOINum
+             WHEN a.[intAccType] = @Expense THEN 3 ELSE NULL END AS [GroupSeq],
+        CAST(NULL AS nvarchar(100)) AS [strBudgetName]
+    FROM #a a
+    WHERE a.[intAccType] >= @Revenue AND EXISTS (SELECT 1 FROM #ad d WHERE d.[intGLNumber] = a.[intGLNumber])
+    ORDER BY [GroupSeq], a.[intAccType], a.[intAccClass], a.[intGLNumber];
+    SELECT j.[intGLNumber], CAST(SUM(j.[decAmount]) AS decimal(19,4)) AS [decAmount], MAX(a.[intAccType]) AS [intAccType]
+    FROM #j j INNER JOIN #a a ON a.[intGLNumber] = j.[intGLNumber]
+    WHERE a.[intAccType] >= @Revenue AND j.[dteJournalDate] >= @SQStart AND j.[dteJournalDate] <= @SQFinish
+      AND CAST(j.[intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))
+    GROUP BY j.[intGLNumber];
+END
+GO
+
+-- The budget of an account in each department of the list for the periods asked (this or last
+-- year's department budgets): SQGLNumber, SQDept, decBudget.
+CREATE PROCEDURE [dbo].[SPRptListBudgetIncomeDeptLoadQuery_2]
+    @SQDept nvarchar(max) = NULL,
+    @SQGLNumber nvarchar(50),
+    @optCurrentYear_IsChecked bit = 1,
+    @intBudPeriodStart int = 1,
+    @intBudPeriodEnds int = 12
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #b ([intGLNumber] nvarchar(50), [intDept] int, [p1] decimal(19,4), [p2] decimal(19,4), [p3] decimal(19,4), [p4] decimal(19,4), [p5] decimal(19,4), [p6] decimal(19,4),
+        [p7] decimal(19,4), [p8] decimal(19,4), [p9] decimal(19,4), [p10] decimal(19,4), [p11] decimal(19,4), [p12] decimal(19,4));
+    IF ISNULL(@optCurrentYear_IsChecked, 1) = 1
+        INSERT INTO #b SELECT [intGLNumber], [intDept], [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12]
+        FROM [dbo].[tblAccountsDeptB] WHERE [intGLNumber] = @SQGLNumber;
+    ELSE
+        INSERT INTO #b SELECT [intGLNumber], [intDept], [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12]
+        FROM [dbo].[tblAccountsDeptBLY] WHERE [intGLNumber] = @SQGLNumber;
+    SELECT [intGLNumber] AS [SQGLNumber], CAST([intDept] AS nvarchar(20)) AS [SQDept],
+        CAST((CASE WHEN @intBudPeriodStart <= 1 AND @intBudPeriodEnds >= 1 THEN ISNULL([p1], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 2 AND @intBudPeriodEnds >= 2 THEN ISNULL([p2], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 3 AND @intBudPeriodEnds >= 3 THEN ISNULL([p3], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 4 AND @intBudPeriodEnds >= 4 THEN ISNULL([p4], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 5 AND @intBudPeriodEnds >= 5 THEN ISNULL([p5], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 6 AND @intBudPeriodEnds >= 6 THEN ISNULL([p6], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 7 AND @intBudPeriodEnds >= 7 THEN ISNULL([p7], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 8 AND @intBudPeriodEnds >= 8 THEN ISNULL([p8], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 9 AND @intBudPeriodEnds >= 9 THEN ISNULL([p9], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 10 AND @intBudPeriodEnds >= 10 THEN ISNULL([p10], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 11 AND @intBudPeriodEnds >= 11 THEN ISNULL([p11], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 12 AND @intBudPeriodEnds >= 12 THEN ISNULL([p12], 0) ELSE 0 END) AS decimal(19,4)) AS [decBudget]
+    FROM #b
+    WHERE CAST([intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','));
+END
+GO
+
+-- The same from a named department budget.
+CREATE PROCEDURE [dbo].[SPRptListBudgetIncomeDeptLoadQuery_MultiDept]
+    @SQDept nvarchar(max) = NULL,
+    @SQGLNumber nvarchar(50),
+    @SQBudgetName nvarchar(100),
+    @intBudPeriodStart int = 1,
+    @intBudPeriodEnds int = 12
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber] AS [SQGLNumber], CAST([intDept] AS nvarchar(20)) AS [SQDept],
+        CAST(SUM((CASE WHEN @intBudPeriodStart <= 1 AND @intBudPeriodEnds >= 1 THEN ISNULL([decPeriod1], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 2 AND @intBudPeriodEnds >= 2 THEN ISNULL([decPeriod2], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 3 AND @intBudPeriodEnds >= 3 THEN ISNULL([decPeriod3], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 4 AND @intBudPeriodEnds >= 4 THEN ISNULL([decPeriod4], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 5 AND @intBudPeriodEnds >= 5 THEN ISNULL([decPeriod5], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 6 AND @intBudPeriodEnds >= 6 THEN ISNULL([decPeriod6], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 7 AND @intBudPeriodEnds >= 7 THEN ISNULL([decPeriod7], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 8 AND @intBudPeriodEnds >= 8 THEN ISNULL([decPeriod8], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 9 AND @intBudPeriodEnds >= 9 THEN ISNULL([decPeriod9], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 10 AND @intBudPeriodEnds >= 10 THEN ISNULL([decPeriod10], 0) ELSE 0 END)
+        + (CASE WHEN @intBudPeriodStart <= 11 AND @intBudPeriodEnds >= 11 THEN ISNULL([decPeriod11], 0) ELSE 0 END) + (CASE WHEN @intBudPeriodStart <= 12 AND @intBudPeriodEnds >= 12 THEN ISNULL([decPeriod12], 0) ELSE 0 END)) AS decimal(19,4)) AS [decBudget]
+    FROM [dbo].[tblMultiBudgetsDT]
+    WHERE [strBudgetName] = @SQBudgetName AND [intGLNumber] = @SQGLNumber
+      AND CAST(ISNULL([intDept], 0) AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))
+    GROUP BY [intGLNumber], [intDept];
+END
+GO
+
+-- Department budgets of this or last year for the departments of the list, read by position:
+-- account, description, type, periods 1 to 12, department.
+CREATE PROCEDURE [dbo].[SPRptListBudgetsDeptLoadQuery_1_1]
+    @optCurrentYear_IsChecked bit = 1,
+    @SQDept nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #b ([intGLNumber] nvarchar(50), [intDept] int, [p1] decimal(19,4), [p2] decimal(19,4), [p3] decimal(19,4), [p4] decimal(19,4), [p5] decimal(19,4), [p6] decimal(19,4),
+        [p7] decimal(19,4), [p8] decimal(19,4), [p9] decimal(19,4), [p10] decimal(19,4), [p11] decimal(19,4), [p12] decimal(19,4));
+    IF ISNULL(@optCurrentYear_IsChecked, 1) = 1
+        INSERT INTO #b SELECT [intGLNumber], [intDept], [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12] FROM [dbo].[tblAccountsDeptB];
+    ELSE
+        INSERT INTO #b SELECT [intGLNumber], [intDept], [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12] FROM [dbo].[tblAccountsDeptBLY];
+    SELECT b.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(b.[p1], 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(b.[p2], 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(b.[p3], 0) AS decimal(19,4)) AS [decPeriod3],
+        CAST(ISNULL(b.[p4], 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(b.[p5], 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(b.[p6], 0) AS decimal(19,4)) AS [decPeriod6],
+        CAST(ISNULL(b.[p7], 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(b.[p8], 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(b.[p9], 0) AS decimal(19,4)) AS [decPeriod9],
+        CAST(ISNULL(b.[p10], 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(b.[p11], 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(b.[p12], 0) AS decimal(19,4)) AS [decPeriod12],
+        b.[intDept]
+    FROM #b b LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = b.[intGLNumber]
+    WHERE CAST(b.[intDept] AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))
+    ORDER BY b.[intGLNumber], b.[intDept];
+END
+GO
+
+-- The lines of a named department budget for the departments of the list, read by position as
+-- SPRptListBudgetsDeptLoadQuery_1_1.
+CREATE PROCEDURE [dbo].[SPRptListBudgetsDeptLoadQuery_MultiDept]
+    @SQBudgetName nvarchar(100),
+    @SQDept nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT b.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], CAST(ISNULL(a.[intAccType], 0) AS int) AS [intAccType],
+        CAST(ISNULL(b.[decPeriod1], 0) AS decimal(19,4)) AS [decPeriod1], CAST(ISNULL(b.[decPeriod2], 0) AS decimal(19,4)) AS [decPeriod2], CAST(ISNULL(b.[decPeriod3], 0) AS decimal(19,4)) AS [decPeriod3],
+        CAST(ISNULL(b.[decPeriod4], 0) AS decimal(19,4)) AS [decPeriod4], CAST(ISNULL(b.[decPeriod5], 0) AS decimal(19,4)) AS [decPeriod5], CAST(ISNULL(b.[decPeriod6], 0) AS decimal(19,4)) AS [decPeriod6],
+        CAST(ISNULL(b.[decPeriod7], 0) AS decimal(19,4)) AS [decPeriod7], CAST(ISNULL(b.[decPeriod8], 0) AS decimal(19,4)) AS [decPeriod8], CAST(ISNULL(b.[decPeriod9], 0) AS decimal(19,4)) AS [decPeriod9],
+        CAST(ISNULL(b.[decPeriod10], 0) AS decimal(19,4)) AS [decPeriod10], CAST(ISNULL(b.[decPeriod11], 0) AS decimal(19,4)) AS [decPeriod11], CAST(ISNULL(b.[decPeriod12], 0) AS decimal(19,4)) AS [decPeriod12],
+        b.[intDept]
+    FROM [dbo].[tblMultiBudgetsDT] b LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = b.[intGLNumber]
+    WHERE b.[strBudgetName] = @SQBudgetName
+      AND CAST(ISNULL(b.[intDept], 0) AS nvarchar(20)) IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQDept, ''), ' ', ''), ','))
+    ORDER BY b.[intGLNumber], b.[intDept];
+END
+GO
+
+-- ===================== Vendor reconciliation lines (001 winVendorrecon bulk copies, 010 SPRptVendorReconLoadQuery) =====================
+-- The reconciling items of a saved vendor reconciliation and of a saved (recurring) one.
+CREATE TABLE [dbo].[tblVendorReconDT] (
+    [lngVenReconId] bigint NOT NULL,
+    [intLineNo] int NOT NULL,
+    [lngReconReason] bigint NULL,
+    [strSource] nvarchar(255) NULL,
+    [dteDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [decDebit] decimal(19,4) NULL DEFAULT 0,
+    [decCredit] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblVendorReconDT] PRIMARY KEY ([lngVenReconId], [intLineNo])
+)
+GO
+
+CREATE TABLE [dbo].[tblVendorReconREDT] (
+    [strREName] nvarchar(255) NOT NULL,
+    [intLineNo] int NOT NULL,
+    [lngReconReason] bigint NULL,
+    [strSource] nvarchar(255) NULL,
+    [dteDate] datetime NULL,
+    [strComment] nvarchar(max) NULL,
+    [decDebit] decimal(19,4) NULL DEFAULT 0,
+    [decCredit] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblVendorReconREDT] PRIMARY KEY ([strREName], [intLineNo])
+)
+GO
+
+-- The vendor reconciliations on the date (of one vendor, or all), read by position: index,
+-- vendor number, vendor name, reconciling total, ledger balance as debit, as credit, reconciled
+-- (the statement balance equals the ledger balance with the items), comment. @IsReconciled 1
+-- keeps only the reconciled ones.
+CREATE PROCEDURE [dbo].[SPRptVendorReconLoadQuery]
+    @dteReconDate datetime,
+    @strVendorNo nvarchar(255) = NULL,
+    @IsReconciled bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intIndex], [strVendorNo], [strVendName], [decTransTotal], [decOpenBalanceDr], [decOpenBalanceCr], [bitIsReconciled], [strComment]
+    FROM (SELECT CAST(r.[lngVenReconId] AS nvarchar(20)) AS [intIndex], r.[strVendorNo], ISNULL(v.[strVendDesc], r.[strVendorNo]) AS [strVendName],
+              CAST(ISNULL((SELECT SUM(ISNULL(d.[decDebit], 0) - ISNULL(d.[decCredit], 0)) FROM [dbo].[tblVendorReconDT] d WHERE d.[lngVenReconId] = r.[lngVenReconId]), 0) AS decimal(19,4)) AS [decTransTotal],
+              CAST(CASE WHEN ISNULL(r.[decLedgerBalance], 0) > 0 THEN r.[decLedgerBalance] ELSE 0 END AS decimal(19,4)) AS [decOpenBalanceDr],
+              CAST(CASE WHEN ISNULL(r.[decLedgerBalance], 0) < 0 THEN -r.[decLedgerBalance] ELSE 0 END AS decimal(19,4)) AS [decOpenBalanceCr],
+              CAST(CASE WHEN ISNULL(r.[decStatementBalance], 0) = ISNULL(r.[decLedgerBalance], 0)
+                        + ISNULL((SELECT SUM(ISNULL(d.[decDebit], 0) - ISNULL(d.[decCredit], 0)) FROM [dbo].[tblVendorReconDT] d WHERE d.[lngVenReconId] = r.[lngVenReconId]), 0)
+                   THEN 1 ELSE 0 END AS bit) AS [bitIsReconciled],
+              ISNULL(r.[strComment], '') AS [strComment], r.[lngVenReconId]
+          FROM [dbo].[tblVendorRecon] r LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = r.[strVendorNo]
+          WHERE CAST(r.[dteReconDate] AS date) = CAST(@dteReconDate AS date) AND (ISNULL(@strVendorNo, '') = '' OR r.[strVendorNo] = @strVendorNo)) x
+    WHERE ISNULL(@IsReconciled, 0) = 0 OR x.[bitIsReconciled] = 1
+    ORDER BY x.[strVendorNo], x.[lngVenReconId];
+END
+GO
+
+-- ===================== Inventory, order and transfer exports as XML (010 DAL.32) =====================
+-- The item (or all items) as an XML document of tblInv rows.
+CREATE PROCEDURE [dbo].[GenerateInventoryXML]
+    @PartNumber nvarchar(100) = '',
+    @TransType nvarchar(10) = 'C'
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT @TransType AS [TransType], [strPartNumber], [strDesc], [intType], [strCategory], [strSubCategory], [strBarCode], [strStockUnit], [strSellUnit], [strBuyUnit],
+        CAST(ISNULL([decSumOnHand], 0) AS decimal(19,4)) AS [decSumOnHand], CAST(ISNULL([decSumAvail], 0) AS decimal(19,4)) AS [decSumAvail], CAST(ISNULL([bitInactive], 0) AS bit) AS [bitInactive]
+    FROM [dbo].[tblInv]
+    WHERE ISNULL(@PartNumber, '') = '' OR [strPartNumber] = @PartNumber
+    ORDER BY [strPartNumber]
+    FOR XML PATH('Item'), ROOT('Inventory');
+END
+GO
+
+-- The lines of an order (or all open orders) as an XML document.
+CREATE PROCEDURE [dbo].[GenerateXml_OX]
+    @WONumber nvarchar(100) = '',
+    @TransType nvarchar(10) = 'C'
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT @TransType AS [TransType], d.[strOrdDocID], d.[intLineNo], d.[strPartNumber], d.[strPartDesc], d.[strLocation], d.[strUnit],
+        CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty], CAST(ISNULL(d.[decQtyRemaining], 0) AS decimal(19,4)) AS [decQtyRemaining]
+    FROM [dbo].[tblOrderDocDT] d INNER JOIN [dbo].[tblOrderDoc] h ON h.[strOrdDocID] = d.[strOrdDocID]
+    WHERE (ISNULL(@WONumber, '') = '' AND ISNULL(h.[bitCleared], 0) = 0) OR d.[strOrdDocID] = @WONumber
+    ORDER BY d.[strOrdDocID], d.[intLineNo]
+    FOR XML PATH('Line'), ROOT('Orders');
+END
+GO
+
+-- A transfer document's lines with the bin they leave (@IsFromLocation) or enter, as an XML document.
+CREATE PROCEDURE [dbo].[GenerateXml_RX]
+    @TrfDocID nvarchar(100) = '',
+    @TransType nvarchar(10) = 'C',
+    @IsFromLocation bit = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT @TransType AS [TransType], d.[strTrfDocID], d.[intLineNo], d.[strPartNumber], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty],
+        CASE WHEN ISNULL(@IsFromLocation, 1) = 1 THEN h.[strFromLoc] ELSE h.[strToLoc] END AS [strLocation],
+        CASE WHEN ISNULL(@IsFromLocation, 1) = 1 THEN d.[lngFromBinId] ELSE d.[lngToBinId] END AS [lngBinId],
+        (SELECT TOP 1 b.[strBinCode] FROM [dbo].[tblInvLocBin] b WHERE b.[lngId] = CASE WHEN ISNULL(@IsFromLocation, 1) = 1 THEN d.[lngFromBinId] ELSE d.[lngToBinId] END) AS [strBinCode]
+    FROM [dbo].[tblInvTrfDocDT] d INNER JOIN [dbo].[tblInvTrfDoc] h ON h.[strTrfDocID] = d.[strTrfDocID]
+    WHERE ISNULL(@TrfDocID, '') = '' OR d.[strTrfDocID] = @TrfDocID
+    ORDER BY d.[strTrfDocID], d.[intLineNo]
+    FOR XML PATH('Line'), ROOT('Transfers');
+END
+GO
+
+-- ===================== Foreign currency revaluation (010 DAL.Reporting, 001 frmForeignCurrencyRevaluationWizard / frmJournalEntry) =====================
+-- The foreign-currency accounts to revalue as at the date: GL accounts (module GL) and, when
+-- asked in @SQlstAccountsType (a comma list: 1 customers, 2 vendors, 3 accounts), the foreign
+-- customers and vendors: module, account number, description, currency.
+CREATE PROCEDURE [dbo].[SPGetForeignAccountsDetails]
+    @SQdtpRevaluationDate datetime,
+    @SQlstAccountsType nvarchar(100) = '3'
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @home nvarchar(100) = (SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE ISNULL([bitHome], 0) = 1);
+    SELECT 'AR' AS [strModule], c.[strCustName] AS [strAccountNumber], ISNULL(c.[strCustDesc], '') AS [strAccountDescription], c.[strCurrency] AS [strCurrencyCode]
+    FROM [dbo].[tblCustomers] c
+    WHERE '1' IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQlstAccountsType, ''), ' ', ''), ','))
+      AND ISNULL(c.[strCurrency], '') <> '' AND c.[strCurrency] <> ISNULL(@home, '')
+    UNION ALL
+    SELECT 'AP', v.[strVendName], ISNULL(v.[strVendDesc], ''), v.[strCurrency]
+    FROM [dbo].[tblVendors] v
+    WHERE '2' IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQlstAccountsType, ''), ' ', ''), ','))
+      AND ISNULL(v.[strCurrency], '') <> '' AND v.[strCurrency] <> ISNULL(@home, '')
+    UNION ALL
+    SELECT 'GL', a.[intGLNumber], ISNULL(a.[strDesc], ''), a.[strCurrency]
+    FROM [dbo].[tblAccounts] a
+    WHERE '3' IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQlstAccountsType, ''), ' ', ''), ','))
+      AND ISNULL(a.[strCurrency], '') <> '' AND a.[strCurrency] <> ISNULL(@home, '') AND ISNULL(a.[bitInactive], 0) = 0
+    ORDER BY 1, 2;
+END
+GO
+
+-- The revaluation of one account (@SQinvToFind the module: GL, AR or AP; @SQAccount its number):
+-- its foreign and home balance up to the date, the rate they imply (REO), the currency's rate on
+-- the date (CurrentROE, foreign units per home unit as tblCurrencyExc keeps it) and the home
+-- amount the revaluation books (RevaluationAmount). @SQFinancialYearCurrent 1 reads only the
+-- current year's postings (a GL account's opening balance included).
+CREATE PROCEDURE [dbo].[GetForeignCurrencyRevaluationDetails]
+    @SQinvToFind nvarchar(10),
+    @SQAccount nvarchar(255),
+    @SQRevauationDate datetime,
+    @SQHomeCurrency nvarchar(100) = NULL,
+    @SQFinancialYearCurrent bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #r ([strModule] nvarchar(10), [strAccountNumber] nvarchar(255), [strAccountDescription] nvarchar(255), [intGLNumber] nvarchar(50), [strDesc] nvarchar(255),
+        [strCurrencyCode] nvarchar(100), [ForeignAmount] decimal(19,4), [LocalAmount] decimal(19,4), [decRate] decimal(19,6));
+    IF @SQinvToFind = 'AR'
+        INSERT INTO #r ([strModule], [strAccountNumber], [strAccountDescription], [intGLNumber], [strDesc], [strCurrencyCode], [ForeignAmount], [LocalAmount]) SELECT 'AR', c.[strCustName], ISNULL(c.[strCustDesc], ''), ISNULL(CAST(c.[intGLNumberAR] AS nvarchar(50)), ''), ISNULL((SELECT TOP 1 a.[strDesc] FROM [dbo].[tblAccounts] a WHERE a.[intGLNumber] = c.[intGLNumberAR]), ''),
+            c.[strCurrency],
+            ISNULL((SELECT SUM(d.[decAmountF]) FROM [dbo].[tblCustTrans] t INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID] WHERE t.[strCustName] = c.[strCustName] AND d.[dteJournalDate] <= @SQRevauationDate AND ISNULL(d.[bitReversed], 0) = 0), 0),
+            ISNULL((SELECT SUM(d.[decAmount]) FROM [dbo].[tblCustTrans] t INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID] WHERE t.[strCustName] = c.[strCustName] AND d.[dteJournalDate] <= @SQRevauationDate AND ISNULL(d.[bitReversed], 0) = 0), 0)
+        FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = @SQAccount;
+    ELSE IF @SQinvToFind = 'AP'
+        INSERT INTO #r ([strModule], [strAccountNumber], [strAccountDescription], [intGLNumber], [strDesc], [strCurrencyCode], [ForeignAmount], [LocalAmount]) SELECT 'AP', v.[strVendName], ISNULL(v.[strVendDesc], ''), '', '', v.[strCurrency], ISNULL(v.[decBalDueF], 0), ISNULL(v.[decBalDue], 0)
+        FROM [dbo].[tblVendors] v WHERE v.[strVendName] = @SQAccount;
+    ELSE
+        INSERT INTO #r ([strModule], [strAccountNumber], [strAccountDescription], [intGLNumber], [strDesc], [strCurrencyCode], [ForeignAmount], [LocalAmount]) SELECT 'GL', a.[intGLNumber], ISNULL(a.[strDesc], ''), a.[intGLNumber], ISNULL(a.[strDesc], ''), a.[strCurrency],
+            CASE WHEN ISNULL(@SQFinancialYearCurrent, 0) = 1 THEN ISNULL(a.[decOpenBalanceF], 0) ELSE 0 END
+                + ISNULL((SELECT SUM(e.[decAmountF]) FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID] WHERE e.[intGLNumber] = a.[intGLNumber] AND j.[dteJournalDate] <= @SQRevauationDate), 0),
+            CASE WHEN ISNULL(@SQFinancialYearCurrent, 0) = 1 THEN ISNULL(a.[decOpenBalance], 0) ELSE 0 END
+                + ISNULL((SELECT SUM(e.[decAmount]) FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID] WHERE e.[intGLNumber] = a.[intGLNumber] AND j.[dteJournalDate] <= @SQRevauationDate), 0)
+        FROM [dbo].[tblAccounts] a WHERE a.[intGLNumber] = @SQAccount;
+    UPDATE #r SET [decRate] = (SELECT TOP 1 e.[decRate] FROM [dbo].[tblCurrencyExc] e WHERE e.[strCurrency] = #r.[strCurrencyCode] AND e.[dteDate] <= @SQRevauationDate ORDER BY e.[dteDate] DESC);
+    SELECT r.[strModule], r.[strAccountNumber], r.[strAccountDescription], r.[intGLNumber], r.[strDesc], r.[strCurrencyCode],
+        CAST(r.[ForeignAmount] AS decimal(19,4)) AS [ForeignAmount], CAST(r.[LocalAmount] AS decimal(19,4)) AS [LocalAmount],
+        CAST(CASE WHEN r.[LocalAmount] = 0 THEN 0 ELSE r.[ForeignAmount] / r.[LocalAmount] END AS decimal(19,6)) AS [REO],
+        CAST(ISNULL(r.[decRate], 0) AS decimal(19,6)) AS [CurrentROE],
+        CAST(CASE WHEN ISNULL(r.[decRate], 0) = 0 THEN 0 ELSE r.[ForeignAmount] / r.[decRate] - r.[LocalAmount] END AS decimal(19,4)) AS [RevaluationAmount]
+    FROM #r r
+    WHERE ISNULL(r.[strCurrencyCode], '') <> '' AND r.[strCurrencyCode] <> ISNULL(@SQHomeCurrency, '');
+END
+GO
+
+-- ===================== Month end, collection letters, order conversion, linked accounts (010 DAL.30/34) =====================
+-- The account's previous-year postings that the bank reconciliation has not matched: journal,
+-- line, date, source, comment, amount.
+CREATE PROCEDURE [dbo].[GetReconPriorCYLY]
+    @GLNumber nvarchar(50)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[lngJourID], e.[intLineNum], j.[dteJournalDate], j.[strSource], ISNULL(e.[strComment], j.[strComment]) AS [strComment], CAST(ISNULL(e.[decAmount], 0) AS decimal(19,4)) AS [decAmount]
+    FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+    WHERE e.[intGLNumber] = @GLNumber
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblBankRecTrans] b WHERE b.[lngJourID] = e.[lngJourID] AND b.[intLineNum] = e.[intLineNum])
+    ORDER BY j.[dteJournalDate], e.[lngJourID], e.[intLineNum];
+END
+GO
+
+-- Customers owing money as at the date, their open balance aged by due date: CustName, CustDesc,
+-- Current (not yet due), Period2 to Period5 (1-30, 31-60, 61-90, over 90 days overdue), TotalDue.
+CREATE PROCEDURE [dbo].[SPCollectionLetters]
+    @SQAsAt datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    CREATE TABLE #o ([strCustName] nvarchar(255), [intDays] int, [decAmount] decimal(19,4));
+    INSERT INTO #o
+    SELECT t.[strCustName], DATEDIFF(day, ISNULL(t.[dteDueDate], t.[dteJournalDate]), @SQAsAt), SUM(ISNULL(d.[decAmount], 0))
+    FROM [dbo].[tblCustTrans] t INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+    WHERE d.[dteJournalDate] <= @SQAsAt AND ISNULL(d.[bitReversed], 0) = 0
+    GROUP BY t.[lngCustTrID], t.[strCustName], t.[dteDueDate], t.[dteJournalDate];
+    SELECT o.[strCustName] AS [CustName], ISNULL(c.[strCustDesc], '') AS [CustDesc],
+        CAST(SUM(CASE WHEN o.[intDays] <= 0 THEN o.[decAmount] ELSE 0 END) AS decimal(19,4)) AS [Current],
+        CAST(SUM(CASE WHEN o.[intDays] BETWEEN 1 AND 30 THEN o.[decAmount] ELSE 0 END) AS decimal(19,4)) AS [Period2],
+        CAST(SUM(CASE WHEN o.[intDays] BETWEEN 31 AND 60 THEN o.[decAmount] ELSE 0 END) AS decimal(19,4)) AS [Period3],
+        CAST(SUM(CASE WHEN o.[intDays] BETWEEN 61 AND 90 THEN o.[decAmount] ELSE 0 END) AS decimal(19,4)) AS [Period4],
+        CAST(SUM(CASE WHEN o.[intDays] > 90 THEN o.[decAmount] ELSE 0 END) AS decimal(19,4)) AS [Period5],
+        CAST(SUM(o.[decAmount]) AS decimal(19,4)) AS [TotalDue]
+    FROM #o o LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = o.[strCustName]
+    GROUP BY o.[strCustName], c.[strCustDesc]
+    HAVING SUM(o.[decAmount]) > 0 AND SUM(CASE WHEN o.[intDays] > 0 THEN o.[decAmount] ELSE 0 END) > 0
+    ORDER BY o.[strCustName];
+END
+GO
+
+-- The open lines of a sales order for converting it to an invoice, the remaining quantity
+-- proposed to invoice.
+CREATE PROCEDURE [dbo].[SPGetSalesOrderConvertDetails]
+    @SQdocNumber varchar(max)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT d.[strOrdDocID], h.[dteJournalDate], d.[strPartNumber], d.[strPartDesc], d.[strLocation], d.[strUnit],
+        CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty], CAST(ISNULL(d.[decQtyRemaining], 0) AS decimal(19,4)) AS [decQtyRemaining],
+        CAST(ISNULL(d.[decQtyRemaining], 0) AS decimal(19,4)) AS [decInvoiceQty], CAST(1 AS bit) AS [blnSelected], d.[intLineNo]
+    FROM [dbo].[tblOrderDocDT] d INNER JOIN [dbo].[tblOrderDoc] h ON h.[strOrdDocID] = d.[strOrdDocID]
+    WHERE d.[strOrdDocID] = @SQdocNumber AND ISNULL(d.[decQtyRemaining], 0) <> 0
+    ORDER BY d.[intLineNo];
+END
+GO
+
+-- The accounts linked to a purpose (receivables, payables, earnings, ...): account, description,
+-- and the purposes it is linked to.
+CREATE PROCEDURE [dbo].[SQFetchLinkedAccounts]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [intGLNumber], [strDesc], CAST(ISNULL([bitLinkAR], 0) AS bit) AS [bitLinkAR], CAST(ISNULL([bitLinkAP], 0) AS bit) AS [bitLinkAP],
+        CAST(ISNULL([bitLinkREarnings], 0) AS bit) AS [bitLinkREarnings], CAST(ISNULL([bitLinkCEarnings], 0) AS bit) AS [bitLinkCEarnings],
+        CAST(ISNULL([bitLinkSalesDisc], 0) AS bit) AS [bitLinkSalesDisc], CAST(ISNULL([bitLinkPurDisc], 0) AS bit) AS [bitLinkPurDisc],
+        CAST(ISNULL([bitLinkAssCosts], 0) AS bit) AS [bitLinkAssCosts], CAST(ISNULL([bitLinkAdjWriteOff], 0) AS bit) AS [bitLinkAdjWriteOff],
+        CAST(ISNULL([bitLinkDeposit], 0) AS bit) AS [bitLinkDeposit], CAST(ISNULL([bitLinkPrePay], 0) AS bit) AS [bitLinkPrePay],
+        CAST(ISNULL([bitLinkExc], 0) AS bit) AS [bitLinkExc], CAST(ISNULL([bitLinkGRV], 0) AS bit) AS [bitLinkGRV], CAST(ISNULL([bitLinkAddCost], 0) AS bit) AS [bitLinkAddCost]
+    FROM [dbo].[tblAccounts]
+    WHERE ISNULL([bitIsLinkedAccount], 0) = 1 OR ISNULL([bitLinkAR], 0) = 1 OR ISNULL([bitLinkAP], 0) = 1 OR ISNULL([bitLinkREarnings], 0) = 1 OR ISNULL([bitLinkCEarnings], 0) = 1
+       OR ISNULL([bitLinkSalesDisc], 0) = 1 OR ISNULL([bitLinkPurDisc], 0) = 1 OR ISNULL([bitLinkAssCosts], 0) = 1 OR ISNULL([bitLinkAdjWriteOff], 0) = 1
+       OR ISNULL([bitLinkDeposit], 0) = 1 OR ISNULL([bitLinkPrePay], 0) = 1 OR ISNULL([bitLinkExc], 0) = 1 OR ISNULL([bitLinkGRV], 0) = 1 OR ISNULL([bitLinkAddCost], 0) = 1
+    ORDER BY [intGLNumber];
+END
+GO
+
+-- ===================== Purchase budget check, projects dashboard, account-number upgrade steps (010) =====================
+-- The budget of an expense account (@item; of a department when @Dept is given) for the period
+-- and for the year to date, against what open purchase orders already commit to it (the order
+-- being entered, @docNumber / @convertingDocNumber, left out). The budget periods count from the
+-- financial year's start month.
+CREATE PROCEDURE [dbo].[prCalculatePurchaseTargetBudgetInfo_Select]
+    @periodStartDate datetime,
+    @periodEndDate datetime,
+    @finYearStartDate datetime,
+    @finYearEndDate datetime,
+    @item nvarchar(100),
+    @docNumber nvarchar(100) = NULL,
+    @convertingDocNumber nvarchar(100) = NULL,
+    @Dept int = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @p1 int = DATEDIFF(month, @finYearStartDate, @periodStartDate) + 1, @p2 int = DATEDIFF(month, @finYearStartDate, @periodEndDate) + 1;
+    CREATE TABLE #b ([intPeriod] int, [decAmount] decimal(19,4));
+    CREATE TABLE #row ([p1] decimal(19,4), [p2] decimal(19,4), [p3] decimal(19,4), [p4] decimal(19,4), [p5] decimal(19,4), [p6] decimal(19,4), [p7] decimal(19,4), [p8] decimal(19,4), [p9] decimal(19,4), [p10] decimal(19,4), [p11] decimal(19,4), [p12] decimal(19,4));
+    IF @Dept IS NULL
+        INSERT INTO #row SELECT [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12] FROM [dbo].[tblAcctBudgets] WHERE [intGLNumber] = @item;
+    ELSE
+        INSERT INTO #row SELECT [decPeriod1], [decPeriod2], [decPeriod3], [decPeriod4], [decPeriod5], [decPeriod6], [decPeriod7], [decPeriod8], [decPeriod9], [decPeriod10], [decPeriod11], [decPeriod12] FROM [dbo].[tblAccountsDeptB] WHERE [intGLNumber] = @item AND [intDept] = @Dept;
+    INSERT INTO #b SELECT 1, [p1] FROM #row UNION ALL SELECT 2, [p2] FROM #row UNION ALL SELECT 3, [p3] FROM #row UNION ALL SELECT 4, [p4] FROM #row UNION ALL SELECT 5, [p5] FROM #row UNION ALL SELECT 6, [p6] FROM #row
+        UNION ALL SELECT 7, [p7] FROM #row UNION ALL SELECT 8, [p8] FROM #row UNION ALL SELECT 9, [p9] FROM #row UNION ALL SELECT 10, [p10] FROM #row UNION ALL SELECT 11, [p11] FROM #row UNION ALL SELECT 12, [p12] FROM #row;
+    CREATE TABLE #c ([dteJournalDate] datetime, [decAmount] decimal(19,4));
+    INSERT INTO #c SELECT h.[dteJournalDate], ISNULL(d.[decLineTotExc], 0)
+    FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+    WHERE d.[strPartNumber] = @item AND ISNULL(h.[bitCleared], 0) = 0 AND (@Dept IS NULL OR h.[intDept] = @Dept)
+      AND h.[strOrdPDocID] <> ISNULL(@docNumber, '') AND h.[strOrdPDocID] <> ISNULL(@convertingDocNumber, '');
+    SELECT CAST(ISNULL((SELECT SUM([decAmount]) FROM #b WHERE [intPeriod] BETWEEN @p1 AND @p2), 0) AS decimal(19,4)) AS [periodBudget],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #c WHERE [dteJournalDate] >= @periodStartDate AND [dteJournalDate] <= @periodEndDate), 0) AS decimal(19,4)) AS [periodCommitment],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #b WHERE [intPeriod] BETWEEN 1 AND @p2), 0) AS decimal(19,4)) AS [yearToDateBudget],
+        CAST(ISNULL((SELECT SUM([decAmount]) FROM #c WHERE [dteJournalDate] >= @finYearStartDate AND [dteJournalDate] <= @periodEndDate), 0) AS decimal(19,4)) AS [yearToDateCommitment],
+        ISNULL((SELECT TOP 1 [strDesc] FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @item), '') AS [description],
+        CAST(NULL AS nvarchar(255)) AS [approvedBy];
+END
+GO
+
+-- The projects not yet completed: ProjNo, ProjName.
+CREATE PROCEDURE [dbo].[prGetActiveProjectsDataMain]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strProjNumber] AS [ProjNo], ISNULL([strProjName], '') AS [ProjName] FROM [dbo].[tblProjects]
+    WHERE [dteActComplete] IS NULL ORDER BY [strProjNumber];
+END
+GO
+
+-- What a project's documents allocated to each stage, read by position: document type, stage,
+-- stage description, quantity, amount (before tax; invoice lines for sales documents, 1, and
+-- purchase lines for purchase documents, @SQPayType and above excluding @SQRecType).
+CREATE PROCEDURE [dbo].[prGetActiveProjectsDataSub]
+    @SQProjNum nvarchar(100),
+    @SQPayType int = 1,
+    @SQRecType int = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT CAST(ISNULL(a.[intDocType], 0) AS int) AS [intDocType], ISNULL(a.[strStage], '') AS [strStage], ISNULL(a.[strStage], '') AS [strStageDesc],
+        CAST(ISNULL(CASE WHEN a.[intDocType] = 1 THEN (SELECT TOP 1 d.[decQty] FROM [dbo].[tblInvoiceDocDT] d WHERE d.[strInvDocID] = a.[strDocNumber] AND d.[intLineNo] = a.[intLineNo])
+                         ELSE (SELECT TOP 1 d.[decBuyQty] FROM [dbo].[tblOrderDocPDT] d WHERE d.[strOrdPDocID] = a.[strDocNumber] AND d.[intLineNo] = a.[intLineNo]) END, 0) AS decimal(19,4)) AS [decQty],
+        CAST(ISNULL(CASE WHEN a.[intDocType] = 1 THEN (SELECT TOP 1 d.[decLineTotExc] FROM [dbo].[tblInvoiceDocDT] d WHERE d.[strInvDocID] = a.[strDocNumber] AND d.[intLineNo] = a.[intLineNo])
+                         ELSE (SELECT TOP 1 d.[decLineTotExc] FROM [dbo].[tblOrderDocPDT] d WHERE d.[strOrdPDocID] = a.[strDocNumber] AND d.[intLineNo] = a.[intLineNo]) END, 0) AS decimal(19,4)) AS [decAmount]
+    FROM [dbo].[tblProjectAllocations] a
+    WHERE a.[strProjNumber] = @SQProjNum AND (a.[intDocType] >= @SQPayType AND a.[intDocType] <> @SQRecType)
+    ORDER BY a.[strStage], a.[intDocType];
+END
+GO
+
+-- The upgrade steps that widen account-number columns (business-intelligence tables) and renumber
+-- accounts of an upgraded company: a database made by this script keeps account numbers as
+-- nvarchar(50) in every table, so nothing is left to change.
+CREATE PROCEDURE [dbo].[prGLAccountNumberColumnRelatedTablesBusInd_Update]
+AS
+BEGIN
+    SET NOCOUNT ON;
+END
+GO
+
+CREATE PROCEDURE [dbo].[prUpdateGLNumberWhenUpgradeCompany]
+AS
+BEGIN
+    SET NOCOUNT ON;
+END
+GO
+
+-- Seeds the standard one-segment structure: each account's number (its first segment) becomes a
+-- primary segment code with the account's description, type, class and group, unless the code is
+-- there already.
+CREATE PROCEDURE [dbo].[prGLSegmentSetupDefaultCodeAndDesc_Add]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @len int = ISNULL((SELECT TOP 1 [intSeg1Length] FROM [dbo].[tblGLSegmentFormatSetup]), 0);
+    INSERT INTO [dbo].[tblGLSegmentSetup] ([intSegmentId], [strCode], [strDescription], [bitIsPrimary], [intAccType], [intAccClass], [intGroupCode])
+    SELECT 1, x.[strCode], MIN(a.[strDesc]), 1, MIN(a.[intAccType]), MIN(a.[intAccClass]), MIN(a.[intGroupCode])
+    FROM (SELECT [intGLNumber], CASE WHEN @len > 0 THEN LEFT([intGLNumber], @len) ELSE [intGLNumber] END AS [strCode] FROM [dbo].[tblAccounts]) x
+    INNER JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = x.[intGLNumber]
+    WHERE NOT EXISTS (SELECT 1 FROM [dbo].[tblGLSegmentSetup] s WHERE s.[intSegmentId] = 1 AND s.[strCode] = x.[strCode])
+    GROUP BY x.[strCode];
+END
+GO
+
+-- ===================== Control panel tables: trading times, logo options, sales-person files and commission, CashGuard, GAAP integration =====================
+-- The days and hours a customer trades (CustomerTradingTimesEntity), per kind of enquiry.
+CREATE TABLE [dbo].[tblCustomerTradingTimes] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [strCustName] nvarchar(255) NOT NULL,
+    [strEnqType] nvarchar(100) NULL,
+    [strDay] nvarchar(20) NOT NULL,
+    [bitEnabled] bit NULL DEFAULT 1,
+    [dteFromTime] datetime NULL,
+    [dteToTime] datetime NULL,
+    CONSTRAINT [PK_tblCustomerTradingTimes] PRIMARY KEY ([lngId])
+)
+GO
+
+-- Which documents print the company logo (the control panel's 18 logo options, one row).
+CREATE TABLE [dbo].[tblCoLogoOpts] (
+    [bitLogoAPInvoices] bit NULL DEFAULT 1,
+    [bitLogoAPReceiving] bit NULL DEFAULT 1,
+    [bitLogoAPOrders] bit NULL DEFAULT 1,
+    [bitLogoAPQuotes] bit NULL DEFAULT 1,
+    [bitLogoAPBulkRFQs] bit NULL DEFAULT 1,
+    [bitLogoAPPayments] bit NULL DEFAULT 1,
+    [bitLogoAPPaymentApprovals] bit NULL DEFAULT 1,
+    [bitLogoARInvoices] bit NULL DEFAULT 1,
+    [bitLogoARDeliveryAdvices] bit NULL DEFAULT 1,
+    [bitLogoAROrders] bit NULL DEFAULT 1,
+    [bitLogoARQuotes] bit NULL DEFAULT 1,
+    [bitLogoARFreehandQuotes] bit NULL DEFAULT 1,
+    [bitLogoARReceipts] bit NULL DEFAULT 1,
+    [bitLogoARCollectionLetters] bit NULL DEFAULT 1,
+    [bitLogoARCustomerStatements] bit NULL DEFAULT 1,
+    [bitLogoARSalesStatements] bit NULL DEFAULT 1,
+    [bitLogoExcelOrderForm] bit NULL DEFAULT 1,
+    [bitLogoContractBilling] bit NULL DEFAULT 1
+)
+GO
+
+-- Files kept against a sales person (CustomSalesPersonFEntity), as tblDeliveryDriversF.
+CREATE TABLE [dbo].[tblSalesPersonsF] (
+    [strSalesName] nvarchar(255) NOT NULL,
+    [strFileName] nvarchar(255) NOT NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] bigint NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL,
+    CONSTRAINT [PK_tblSalesPersonsF] PRIMARY KEY ([strSalesName], [strFileName])
+)
+GO
+
+-- A sales person's commission scale (SalesPersonsCommissionEntity): from value, to value, percentage.
+CREATE TABLE [dbo].[tblSalesPersonsCommission] (
+    [uID] uniqueidentifier NOT NULL,
+    [intLineNo] int NOT NULL,
+    [strValueFrom] nvarchar(100) NULL,
+    [strValueTo] nvarchar(100) NULL,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    CONSTRAINT [PK_tblSalesPersonsCommission] PRIMARY KEY ([uID], [intLineNo])
+)
+GO
+
+-- CashGuard cash recycler connections (CashGuardSettingEntity), per configuration type and user.
+CREATE TABLE [dbo].[tblCashGuardSettings] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [intConfigType] int NULL,
+    [intAPIType] int NULL,
+    [strIPAddress] nvarchar(100) NULL,
+    [intPortNumber] int NULL,
+    [strCOMPort] nvarchar(50) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strCreatedBy] nvarchar(255) NULL,
+    [dteCreated] datetime NULL,
+    [strUpdatedBy] nvarchar(255) NULL,
+    [dteUpdated] datetime NULL,
+    CONSTRAINT [PK_tblCashGuardSettings] PRIMARY KEY ([lngID])
+)
+GO
+
+-- GAAP integration: the stores (GAAPStoreEntity; the API key is kept encrypted) and how each
+-- store's departments, customers, tender types and suppliers map to this company's records.
+CREATE TABLE [dbo].[tblGAAPStoreSetup] (
+    [StoreId] int IDENTITY(1,1) NOT NULL,
+    [StoreName] nvarchar(255) NULL,
+    [APIKey] nvarchar(max) NULL,
+    [EndpointURL] nvarchar(500) NULL,
+    [StoreEDICode] nvarchar(100) NULL,
+    [GAAPControlAccount] nvarchar(50) NULL,
+    [Comment] nvarchar(max) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [SaleVATCode] nvarchar(100) NULL,
+    [PurchaseVATCode] nvarchar(100) NULL,
+    [IsEnableEDI] bit NULL DEFAULT 0,
+    [LastImportDate] datetime NULL,
+    CONSTRAINT [PK_tblGAAPStoreSetup] PRIMARY KEY ([StoreId])
+)
+GO
+
+CREATE TABLE [dbo].[tblGAAPStoreDepartments] (
+    [StoreId] int NOT NULL,
+    [GAAPDepartment] nvarchar(255) NOT NULL,
+    [RevenueAccountNumber] nvarchar(50) NULL,
+    [PurchasesAccountNumber] nvarchar(50) NULL,
+    CONSTRAINT [PK_tblGAAPStoreDepartments] PRIMARY KEY ([StoreId], [GAAPDepartment])
+)
+GO
+
+CREATE TABLE [dbo].[tblGAAPStoreCustomers] (
+    [StoreId] int NOT NULL,
+    [GAAPAccountName] nvarchar(255) NOT NULL,
+    [CustomerNumber] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblGAAPStoreCustomers] PRIMARY KEY ([StoreId], [GAAPAccountName])
+)
+GO
+
+CREATE TABLE [dbo].[tblGAAPStoreTenderTypes] (
+    [StoreId] int NOT NULL,
+    [GAAPPayTypeDescription] nvarchar(255) NOT NULL,
+    [GLAccountNumber] nvarchar(50) NULL,
+    CONSTRAINT [PK_tblGAAPStoreTenderTypes] PRIMARY KEY ([StoreId], [GAAPPayTypeDescription])
+)
+GO
+
+CREATE TABLE [dbo].[tblGAAPStoreSuppliers] (
+    [StoreId] int NOT NULL,
+    [GAAPSupplier] nvarchar(255) NOT NULL,
+    [SupplierNumber] nvarchar(255) NULL,
+    CONSTRAINT [PK_tblGAAPStoreSuppliers] PRIMARY KEY ([StoreId], [GAAPSupplier])
+)
+GO
+
+CREATE TABLE [dbo].[tblSalesDocBOM] (
+    [strDocID] nvarchar(100) NOT NULL,
+    [strDocType] nvarchar(50) NOT NULL,
+    [intMainLineNo] int NOT NULL,
+    [intLineNo] int NOT NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strPartItemNumber] nvarchar(100) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [decUsedQty] decimal(19,4) NULL DEFAULT 0,
+    [decSelling] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decGLCalc] decimal(19,4) NULL DEFAULT 0,
+    [strBinId] nvarchar(50) NULL,
+    CONSTRAINT [PK_tblSalesDocBOM] PRIMARY KEY ([strDocID], [strDocType], [intMainLineNo], [intLineNo])
+)
 GO

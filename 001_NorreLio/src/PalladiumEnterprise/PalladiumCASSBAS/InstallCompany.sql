@@ -534,3 +534,7 @@ INSERT INTO tblTaxCodes (strTaxCode, strDescription, intAllowedJournals) VALUES 
 INSERT INTO tblTaxCodeExt (strTaxCode, strTaxName, decRate, bitIncluded, intStatus) VALUES ('S', 'VAT', 15, 0, 0);
 INSERT INTO tblTaxCodeExt (strTaxCode, strTaxName, decRate, bitIncluded, intStatus) VALUES ('E', 'VAT', 0, 0, 2);
 GO
+
+-- The company logo prints on every kind of document (the one row of logo options).
+INSERT INTO tblCoLogoOpts (bitLogoAPInvoices) VALUES (1);
+GO

@@ -19,7 +19,6 @@ using Palladium.ViewModels.HelperClasses;
 using NorreLio.Palladium.Common.Tax;
 using System.Windows.Input;
 using DevExpress.Xpf.Editors.Settings;
-using Palladium.Common.BO.AccountsReceivable;
 using Palladium.ViewModels.CRM;
 using Palladium.Views.CRM;
 using Palladium.Views.ReportViewer;

@@ -1,5 +1,4 @@
 using Palladium.CustomControls;
-using Palladium.Shared;
 using Palladium.Common.Helpers;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;

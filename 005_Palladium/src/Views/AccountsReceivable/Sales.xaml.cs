@@ -1,7 +1,6 @@
 using DevExpress.Xpf.Grid;
 using Palladium.Common.Enums;
 using Palladium.CustomControls;
-using Palladium.Reports.AR;
 using Palladium.ViewModels;
 using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.ReportViewer;
@@ -18,8 +17,6 @@ using System.Collections.ObjectModel;
 using System.Runtime.CompilerServices;
 using Palladium.ViewModels.ViewModels.PointOfSale;
 using System.ComponentModel;
-using Palladium.ViewModels.InterimTransactions;
-using Palladium.ViewModels.POS;
 using Palladium.ViewModels.ControlPanel;
 using Palladium.ViewModels.AccountsPayable;
 using Palladium.Common;

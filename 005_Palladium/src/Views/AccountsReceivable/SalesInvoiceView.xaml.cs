@@ -25,19 +25,15 @@ using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
 using Palladium.Reports;
 
-using Palladium.Common.Models.AccountsReceivable;
 
-using Palladium.Common.Services.AccountsReceivable;
 using Palladium.Common.Services;
 
 using Helpers = Palladium.Common.Helpers;
-using Services = Palladium.Common.Services.AccountsReceivable;
 using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Grid;
 using DevExpress.Xpf.Ribbon;
 using DevExpress.Xpf.Docking;
 using DevExpress.Xpf.Docking.VisualElements;
-using Palladium.Entities.AvailableCredit;
 using System.Collections.ObjectModel;
 
 namespace Palladium.Views.AccountsReceivable

@@ -1,5 +1,4 @@
 using Palladium.CustomControls;
-using Palladium.CustomControls.AccountsReceivable.Maintenance;
 using Palladium.Entities;
 using System;
 using System.ComponentModel;
@@ -12,7 +11,6 @@ using DevExpress.Xpf.Grid;
 using DevExpress.Data;
 using DevExpress.Xpf.Core;
 using DevExpress.Xpf.Editors;
-using Palladium.Entities.AccountsReceivable.Maintenance;
 using Palladium.Common.Helpers;
 using Palladium.Common;
 

@@ -8,13 +8,11 @@ using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Grid;
 using DevExpress.Xpf.Docking.Base;
 using System.Diagnostics;
-using Palladium.UserMessages;
 using System.Windows.Threading;
 using Palladium.Common.Helpers;
 using DevExpress.Xpf.Grid.LookUp;
 using Palladium.CustomControls;
 using DevExpress.Xpf.Printing;
-using Palladium.Common.Logging.Events;
 
 
 namespace Palladium.Views.CRM

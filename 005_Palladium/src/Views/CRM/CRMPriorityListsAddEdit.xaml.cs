@@ -2,7 +2,6 @@ using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Docking.Base;
 using DevExpress.Xpf.Grid;
 using Palladium.CustomControls;
-using Palladium.UserMessages;
 using Palladium.ViewModels.CRM;
 using System.Windows;
 using System.Windows.Controls;

@@ -1,5 +1,4 @@
 using Palladium.ViewModels.ControlPanel;
-using Palladium.ViewModels.Entry;
 
 namespace Palladium.Views.ControlPanel
 {

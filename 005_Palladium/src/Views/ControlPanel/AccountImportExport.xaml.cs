@@ -7,7 +7,6 @@ using DevExpress.Xpf.Bars;
 using Palladium.Common.Helpers;
 using Palladium.ViewModels.ControlPanel;
 
-using Palladium.Entities.Controlpanel;
 using Palladium.CustomControls;
 using Palladium.Views;
 using System.Windows.Forms;

@@ -1,6 +1,5 @@
 using Palladium.CustomControls;
 using Palladium.Common.Helpers;
-using Palladium.ViewModels.Catalogs;
 using Palladium.ViewModels.ControlPanel;
 using System.Windows;
 using System.Windows.Controls;

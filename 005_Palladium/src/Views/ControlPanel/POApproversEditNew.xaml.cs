@@ -5,8 +5,6 @@ using System.Windows;
 using System.Windows.Interop;
 using Palladium.CustomControls;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.ViewModels.EntryDockViewModels;
-using Palladium.ViewModels.Reports;
 
 namespace Palladium.Views.ControlPanel
 {

@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.Windows;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.ViewModels.EntryDockViewModels;
 using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.Views.ControlPanel

@@ -1,7 +1,6 @@
 using Palladium.Common.Helpers;
 using Palladium.Entities;
 using Palladium.ViewModels.ControlPanel;
-using Palladium.ViewModels.Reports;
 using System.Data.SqlClient;
 
 namespace Palladium.Views.ControlPanel

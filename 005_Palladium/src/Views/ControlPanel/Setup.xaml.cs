@@ -3,7 +3,6 @@ using System.Linq;
 using System.Windows;
 
 using Palladium.ViewModels.ControlPanel;
-using Palladium.CustomControls.Common.Interfaces;
 
 namespace Palladium.Views.ControlPanel
 {

@@ -6,7 +6,6 @@ using System.Windows;
 using System.Windows.Controls;
 
 
-using PallComLibSt;
 
 using Palladium.CustomControls;
 using Palladium.Common;

@@ -16,7 +16,6 @@ using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Editors;
 using DevExpress.Xpf.LayoutControl;
 
-using PallComLibSt;
 
 using Palladium.CustomControls;
 using Palladium.Common;

@@ -1,7 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 using Palladium.Common.Helpers;
-using Palladium.Common.Logging;
 using Palladium.ViewModels.Help;
 using Palladium.Help.SoftwareLicensing;
 using Palladium.Common.Shared;

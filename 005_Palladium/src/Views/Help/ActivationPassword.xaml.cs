@@ -1,7 +1,6 @@
 using System.Windows;
 using System.ComponentModel;
 using System.Windows.Controls;
-using Palladium.Common.Logging;
 using Palladium.ViewModels.Help;
 
 namespace Palladium.Views.Help

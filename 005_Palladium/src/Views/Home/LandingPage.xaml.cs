@@ -2,26 +2,19 @@
 
 namespace Palladium.Views.Home
 {
-    using PalladiumCommon.Extension;
     using Palladium.Common.Constants;
     using Palladium.Common.Enums;
     using Palladium.Common.Helpers;
     using NorreLio.Palladium.Common.Settings;
     using Palladium.Common.Shared;
     using Palladium.CustomControls;
-    using Palladium.CustomControls.Exception;
     using Palladium.Entities;
-    using Palladium.Entities.CentralWarehouse;
-    using Palladium.Entities.CRM;
-    using Palladium.Entities.Help;
     using Palladium.ViewModels;
     using Palladium.ViewModels.AccountsReceivable;
-    using Palladium.ViewModels.CentralWarehouse;
     using Palladium.ViewModels.ControlPanel.SystemAdministrator;
     using Palladium.ViewModels.CRM;
     using Palladium.ViewModels.HelperClasses;
     using Palladium.ViewModels.ViewModels.Home;
-    using Palladium.ViewModels.Mobile;
     using Palladium.ViewModels.PointOfSale;
     using Palladium.Views.AccountsReceivable;
     using Palladium.Views.ControlPanel;
@@ -29,7 +22,6 @@ namespace Palladium.Views.Home
     using Palladium.Views.Dashboard;
     using Palladium.Views.Help;
     using Palladium.Views.PointOfSale;
-    using Reporting;
     using System;
     using System.Collections.Generic;
     using System.ComponentModel;

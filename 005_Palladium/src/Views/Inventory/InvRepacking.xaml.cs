@@ -10,7 +10,6 @@ using DevExpress.Xpf.Grid;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
-using Palladium.Common.Base_Class;
 using Palladium.Entities.Inventory;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Inventory;
@@ -19,7 +18,6 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using DevExpress.Xpf.Bars;
 using Timer=System.Timers.Timer;
-using Palladium.Common.Confirmation_Message;
 
 namespace Palladium.Views.Inventory
 {

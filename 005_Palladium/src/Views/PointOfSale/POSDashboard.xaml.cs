@@ -3,8 +3,6 @@ using DevExpress.Xpf.Core;
 using DevExpress.Xpf.Editors;
 using DevExpress.Xpf.Grid;
 using Palladium.Common.Enums;
-using Palladium.CustomControls.DetailView;
-using Palladium.CustomControls.Help;
 using Palladium.Entities;
 using Palladium.PointOfSale;
 using Palladium.ViewModels;

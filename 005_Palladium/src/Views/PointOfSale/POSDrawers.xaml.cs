@@ -7,7 +7,6 @@ using DevExpress.XtraPrinting;
 using Palladium.Common.Helpers;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.Entities.Reports;
 using Palladium.ViewModels;
 using Palladium.ViewModels.PointOfSale;
 

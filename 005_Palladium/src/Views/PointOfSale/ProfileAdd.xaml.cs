@@ -17,7 +17,6 @@ using Palladium.Common.Enums;
 using Palladium.Entities;
 using Palladium.Entities.PointOfSale;
 using Palladium.PointOfSale;
-using Palladium.POSCommon.Enums;
 using Palladium.Reports;
 using Palladium.ViewModels;
 using Palladium.ViewModels.PointOfSale;

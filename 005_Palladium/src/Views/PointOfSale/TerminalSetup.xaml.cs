@@ -2,8 +2,6 @@ using System.ComponentModel;
 using System.Windows;
 using DevExpress.Xpf.Grid;
 using Palladium.Common.Helpers;
-using Palladium.Common.Helpers.PointOfSale;
-using Palladium.Common.Messages.PointOfSale;
 using Palladium.Entities.PointOfSale;
 using Palladium.ViewModels.PointOfSale;
 

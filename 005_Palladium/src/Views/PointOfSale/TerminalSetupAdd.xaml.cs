@@ -4,7 +4,6 @@ using System.Windows.Controls;
 using System.Windows.Media.Animation;
 using DevExpress.Xpf.Grid;
 using Palladium.Common.Helpers;
-using Palladium.Common.Helpers.PointOfSale;
 using Palladium.CustomControls;
 using Palladium.PointOfSale;
 using Palladium.ViewModels.PointOfSale;

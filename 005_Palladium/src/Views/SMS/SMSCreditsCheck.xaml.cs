@@ -1,6 +1,5 @@
 using System.Windows;
 using System.Windows.Controls;
-using Palladium.Common.Logging;
 using Palladium.Common.Shared;
 using Palladium.ViewModels.SMS;
 

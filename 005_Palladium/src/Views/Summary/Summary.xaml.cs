@@ -1,4 +1,3 @@
-using Palladium.Entities.Utils;
 using Palladium.ViewModels.Summary;
 using System.Windows;
 using System.Windows.Controls;

@@ -1,5 +1,4 @@
 using System.Windows;
-using Palladium.Common.Handlers;
 using Palladium.Common.Enums;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Warehouse;

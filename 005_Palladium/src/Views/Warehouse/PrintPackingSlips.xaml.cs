@@ -2,7 +2,6 @@ using System;
 using Palladium.Common.Enums;
 using Palladium.CustomControls;
 using Palladium.Common.Helpers;
-using Palladium.Common.Handlers;
 using Palladium.ViewModels.Warehouse;
 
 namespace Palladium.Views.Warehouse

@@ -1,5 +1,4 @@
 using System.Windows;
-using PallComLibSt;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Warehouse;
 using System;
@@ -13,7 +12,6 @@ using Palladium.Entities;
 using System.ComponentModel;
 using Palladium.Views.ReportViewer;
 using DevExpress.Xpf.Bars;
-using Palladium.Common.Interfaces;
 
 namespace Palladium.Views.Warehouse
 {

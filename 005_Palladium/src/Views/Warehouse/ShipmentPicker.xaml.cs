@@ -4,7 +4,6 @@ using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.Entities.CommonEntity;
-using Palladium.Reports.Sales;
 using Palladium.ViewModels;
 using Palladium.ViewModels.Warehouse;
 using System.Linq;

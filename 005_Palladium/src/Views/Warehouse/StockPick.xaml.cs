@@ -1,7 +1,6 @@
 using DevExpress.Data;
 using DevExpress.Xpf.Grid;
 using Palladium.Common.Enums;
-using Palladium.Common.Handlers;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

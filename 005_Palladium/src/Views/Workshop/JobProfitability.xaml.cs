@@ -1,6 +1,5 @@
 using Palladium.ViewModels;
 using Palladium.ViewModels.Workshop;
-using Palladium.Entities.ActiveReport;
 using Palladium.ViewModels.ReportViewer;
 using System.ComponentModel;
 

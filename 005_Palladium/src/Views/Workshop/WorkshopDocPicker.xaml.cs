@@ -1,6 +1,5 @@
 namespace Palladium.Views.Workshop
 {
-    using Common.Enums.Workshop;
     using Common.Helpers;
     using Palladium.ViewModels.Workshop;
     using System;

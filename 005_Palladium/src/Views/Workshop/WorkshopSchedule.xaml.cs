@@ -2,7 +2,6 @@ using Palladium.ViewModels.Workshop;
 using DevExpress.Xpf.Scheduler;
 using DevExpress.Xpf.Bars;
 using DevExpress.Xpf.Scheduler.UI;
-using Palladium.Common.Materialized;
 using Palladium.CustomControls;
 using Palladium.ViewModels;
 

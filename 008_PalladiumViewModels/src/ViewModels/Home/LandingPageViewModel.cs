@@ -2325,7 +2325,7 @@ namespace Palladium.ViewModels.ViewModels.Home
 
                         if (OpenFormsCount() > 0)
                         {
-                            throw new Common.Helpers.InvalidUserOperationException(ExceptionMessage.NoEntryPOS);
+                            throw new Palladium.Common.Helpers.InvalidUserOperationException(ExceptionMessage.NoEntryPOS);
                         }
 
                         if (EventOpenMainForm != null)

@@ -7,7 +7,6 @@ using System;
 using System.Security.Cryptography;
 using System.Windows.Forms;
 using Palladium.CustomControls;
-using Palladium.BusinessService.HelperService;
 
 namespace Palladium.ViewModels.ViewModels.LogIn
 {

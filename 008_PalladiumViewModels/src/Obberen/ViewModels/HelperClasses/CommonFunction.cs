@@ -253,7 +253,7 @@ namespace Palladium.ViewModels.HelperClasses
                 {
                     if (window != null && window.DataContext != null && window.DataContext.ToString().Contains("LandingPage"))
                     {
-                        isCompanyIsExclusiveMode = ((Obberen.ViewModels.ViewModels.Home.LandingPageViewModel)((System.Windows.Window)window).DataContext).IsCompanyIsExclusiveMode;
+                        isCompanyIsExclusiveMode = ((Palladium.ViewModels.ViewModels.Home.LandingPageViewModel)((System.Windows.Window)window).DataContext).IsCompanyIsExclusiveMode;
                         break;
                     }
                 }

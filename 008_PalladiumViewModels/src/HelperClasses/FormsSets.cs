@@ -1,0 +1,157 @@
+using Palladium.DataAccess.Repository;
+using System;
+using System.Collections.Generic;
+using System.Data.SqlClient;
+using System.Linq;
+using System.Threading.Tasks;
+
+namespace Palladium.ViewModels.HelperClasses
+{
+    /// <summary>
+    /// The forms (report layouts), printers and e-mail texts set up per document type: tblForms holds
+    /// the global row (bitGlobal = 1) and one row per machine, tblFormsP the printers of each machine
+    /// (clFormsSets in the main program reads the same rows). For a machine its own value wins over
+    /// the global one; an empty value means none is set and the caller takes its built-in form.
+    /// </summary>
+    public class FormsSets
+    {
+        // Document key -> column in tblForms (the unnamed colNN columns sit where clFormsSets reads them).
+        private static readonly Dictionary<string, string> FormColumns = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
+        {
+            { "POS", "col16" }, { "POSSO", "strPOSSO" }, { "POSSQ", "strPOSSQ" }, { "POSLB", "strPOSLB" },
+            { "POSDE", "strPOSDE" }, { "POSMR", "strPOSMR" }, { "POSCD", "strPOSCD" }, { "POSVP", "strPOSVP" },
+            { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
+            { "ReceivablesEmailCN", "col44" }, { "ReceivablesEmailRC", "col46" }, { "ReceivablesEmailST", "col49" }
+        };
+
+        // Document key -> printer column in tblFormsP.
+        private static readonly Dictionary<string, string> PrinterColumns = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
+        {
+            { "POS", "col14" }, { "POSSO", "strPOSSO" }, { "POSSQ", "strPOSSQ" }, { "POSLB", "strPOSLB" },
+            { "POSDE", "strPOSDE" }, { "POSMR", "strPOSMR" }, { "POSCD", "strPOSCD" }, { "POSVP", "strPOSVP" },
+            { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" }
+        };
+
+        private readonly bool _globalSet;
+        private readonly string _connectionString;
+        private readonly Dictionary<string, string> _forms = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+        private readonly Dictionary<string, string> _printers = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
+
+        public FormsSets() : this(false, "")
+        {
+        }
+
+        public FormsSets(bool pGlobalSet) : this(pGlobalSet, "")
+        {
+        }
+
+        /// <summary>
+        /// pGlobalSet reads the global row only (no printers: they belong to a machine); else this
+        /// machine's values over the global ones. An empty connection string means the company database.
+        /// </summary>
+        public FormsSets(bool pGlobalSet, string pConnectionString)
+        {
+            _globalSet = pGlobalSet;
+            _connectionString = pConnectionString;
+        }
+
+        public string POS { get { return Form("POS"); } }
+        public string POSSO { get { return Form("POSSO"); } }
+        public string POSSQ { get { return Form("POSSQ"); } }
+        public string POSLB { get { return Form("POSLB"); } }
+        public string POSDE { get { return Form("POSDE"); } }
+        public string POSMR { get { return Form("POSMR"); } }
+        public string POSCD { get { return Form("POSCD"); } }
+        public string POSVP { get { return Form("POSVP"); } }
+        public string POSRC { get { return Form("POSRC"); } }
+        public string POSRCCopy { get { return Form("POSRCCopy"); } }
+        public string ReceivablesEmailCN { get { return Form("ReceivablesEmailCN"); } }
+        public string ReceivablesEmailRC { get { return Form("ReceivablesEmailRC"); } }
+        public string ReceivablesEmailST { get { return Form("ReceivablesEmailST"); } }
+
+        public string PrinterPOS { get { return Printer("POS"); } }
+        public string PrinterPOSSO { get { return Printer("POSSO"); } }
+        public string PrinterPOSSQ { get { return Printer("POSSQ"); } }
+        public string PrinterPOSLB { get { return Printer("POSLB"); } }
+        public string PrinterPOSDE { get { return Printer("POSDE"); } }
+        public string PrinterPOSMR { get { return Printer("POSMR"); } }
+        public string PrinterPOSCD { get { return Printer("POSCD"); } }
+        public string PrinterPOSVP { get { return Printer("POSVP"); } }
+        public string PrinterPOSRC { get { return Printer("POSRC"); } }
+        public string PrinterPOSRCCopy { get { return Printer("POSRCCopy"); } }
+
+        /// <summary>Reads every form, e-mail text and printer of the set.</summary>
+        public async Task LoadData()
+        {
+            Fetch(FormColumns.Keys);
+        }
+
+        /// <summary>
+        /// Reads the forms and printers of a POS document type: the key names the property ("POSLB"),
+        /// and the types named on from it come along ("POSRC" brings POSRCCopy, "POS" every POS type).
+        /// </summary>
+        public async Task FetchPOSReportsPath(string pTransType)
+        {
+            Fetch(FormColumns.Keys.Where(key => key.StartsWith(pTransType, StringComparison.OrdinalIgnoreCase)).ToList());
+        }
+
+        private string Form(string pKey)
+        {
+            string value;
+            return _forms.TryGetValue(pKey, out value) ? value : "";
+        }
+
+        private string Printer(string pKey)
+        {
+            string value;
+            return _printers.TryGetValue(pKey, out value) ? value : "";
+        }
+
+        private void Fetch(IEnumerable<string> pKeys)
+        {
+            string connectionString = string.IsNullOrEmpty(_connectionString) ? new BaseViewModelDB().GetConnectionString() : _connectionString;
+            using (SqlConnection connection = new SqlConnection(connectionString))
+            {
+                connection.Open();
+                Dictionary<string, object> globalRow = ReadRow(connection, "SELECT * FROM tblForms WHERE bitGlobal = 1");
+                Dictionary<string, object> localRow = _globalSet ? null : ReadRow(connection, "SELECT * FROM tblForms WHERE bitGlobal = 0 AND strMachine = @SQMachName");
+                Dictionary<string, object> printerRow = _globalSet ? null : ReadRow(connection, "SELECT * FROM tblFormsP WHERE strMachine = @SQMachName");
+                foreach (string key in pKeys)
+                {
+                    string column;
+                    if (!FormColumns.TryGetValue(key, out column))
+                        continue;
+                    string value = Value(localRow, column);
+                    _forms[key] = value.Length > 0 ? value : Value(globalRow, column);
+                    if (PrinterColumns.TryGetValue(key, out column))
+                        _printers[key] = Value(printerRow, column);
+                }
+            }
+        }
+
+        private static Dictionary<string, object> ReadRow(SqlConnection pConnection, string pSql)
+        {
+            using (SqlCommand command = new SqlCommand(pSql, pConnection))
+            {
+                command.Parameters.AddWithValue("@SQMachName", Environment.MachineName);
+                using (SqlDataReader reader = command.ExecuteReader())
+                {
+                    if (!reader.Read())
+                        return null;
+                    Dictionary<string, object> row = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
+                    for (int i = 0; i < reader.FieldCount; i++)
+                        row[reader.GetName(i)] = reader.GetValue(i);
+                    return row;
+                }
+            }
+        }
+
+        private static string Value(Dictionary<string, object> pRow, string pColumn)
+        {
+            object value;
+            if (pRow == null || !pRow.TryGetValue(pColumn, out value) || value == null || value == DBNull.Value)
+                return "";
+            return Convert.ToString(value);
+        }
+    }
+}

@@ -1,0 +1,48 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Linq;
+using Palladium.Entities;
+
+namespace Palladium.BusinessService
+{
+    /// <summary>A customer's trading and delivery hours, through the procedures clCustomerTradingTimes uses.</summary>
+    public class CustomerTradingTimesService : ServiceBase
+    {
+        public IEnumerable<CustomerTradingTimesEntity> GetCustomerEnabledDaysByEnquiryType(string custName, string type) => Rows(Table("spCustomerTradingTimes_Search", new { SQstrCustName = custName, SQstrEnqType = type }));
+
+        public IEnumerable<CustomerTradingTimesEntity> FindCustomerTradingTimes(string custName) => Rows(Table("spFindCustomerTradingTimes", new { SQstrCustName = custName }));
+
+        public int DeleteCustomerTradingTimes(string customerName) => Execute("spDeleteCustomerTradingTimesByCustomer", new { SQstrCustName = customerName });
+
+        /// <summary>Adds the rows in one transaction; the number added.</summary>
+        public int AddCustomerTradingTimes(List<CustomerTradingTimesEntity> customerTradingTimesEntity)
+        {
+            int count = 0;
+            using (var db = Open(true))
+            {
+                foreach (var row in customerTradingTimesEntity)
+                    count += db.Execute("spAddCustomerTradingTimes", new { SQstrCustName = row.CustName, SQstrDay = row.Day, SQdteFromTime = TimeOnDay(row.FromTime), SQdteToTime = TimeOnDay(row.ToTime), SQstrEnqType = row.EnqType, SQbitEnabled = row.IsEnabled }) > 0 ? 1 : 0;
+                db.Commit();
+            }
+            return count;
+        }
+
+        // The hours are kept as times of day on 1900-01-01 and carried back on the entity's dates.
+        private static DateTime TimeOnDay(DateTime time) => new DateTime(1900, 1, 1).Add(time.TimeOfDay);
+
+        private static List<CustomerTradingTimesEntity> Rows(DataTable table)
+        {
+            TimeSpan Time(object value) => value is DateTime date ? date.TimeOfDay : TimeSpan.Zero;
+            return table.Rows.Cast<DataRow>().Select(r => new CustomerTradingTimesEntity
+            {
+                CustName = r["strCustName"] as string,
+                Day = r["strDay"] as string,
+                FromTime = DateTime.MinValue.Add(Time(r["dteFromTime"])),
+                ToTime = DateTime.MinValue.Add(Time(r["dteToTime"])),
+                EnqType = r["strEnqType"] as string,
+                IsEnabled = r["bitEnabled"] is bool enabled && enabled
+            }).ToList();
+        }
+    }
+}
