@@ -80,6 +80,13 @@ namespace Palladium.CustomControls
             Show(title, message, resolve, Details(ex), MessageType.Error, isPOS);
         }
 
+        /// <summary>Shows the given title and message as an error; the exception (may be null) is logged.</summary>
+        public static void ShowDialog(Exception ex, string title, string message)
+        {
+            LogError(ex);
+            Show(title, message, "", Details(ex), MessageType.Error, false);
+        }
+
         /// <summary>Appends the exception with its time and stack to the error log (ErrorLogPath).</summary>
         public static void LogError(Exception ex)
         {

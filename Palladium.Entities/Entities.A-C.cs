@@ -1125,8 +1125,8 @@ namespace Palladium.Entities
         public bool IsNotificationRead { get => _isNotificationRead; set => Set(ref _isNotificationRead, value); }
         private bool _isSalesGroup;
         public bool IsSalesGroup { get => _isSalesGroup; set => Set(ref _isSalesGroup, value); }
-        private string _cRMItemTypeOptFieldsEntities;
-        public string CRMItemTypeOptFieldsEntities { get => _cRMItemTypeOptFieldsEntities; set => Set(ref _cRMItemTypeOptFieldsEntities, value); }
+        private ObservableCollection<CRMItemTypeOptFieldsEntity> _cRMItemTypeOptFieldsEntities;
+        public ObservableCollection<CRMItemTypeOptFieldsEntity> CRMItemTypeOptFieldsEntities { get => _cRMItemTypeOptFieldsEntities; set => Set(ref _cRMItemTypeOptFieldsEntities, value); }
         private string _notiificationRead;
         public string NotiificationRead { get => _notiificationRead; set => Set(ref _notiificationRead, value); }
         private string _notificationsType;
@@ -1175,6 +1175,14 @@ namespace Palladium.Entities
 
     public partial class CRMFunnelChartEntity : BaseEntity
     {
+        private string _activityName;
+        public string ActivityName { get => _activityName; set => Set(ref _activityName, value); }
+        private decimal _salesPipelinePercentage;
+        public decimal SalesPipelinePercentage { get => _salesPipelinePercentage; set => Set(ref _salesPipelinePercentage, value); }
+        private int _activityCount;
+        public int ActivityCount { get => _activityCount; set => Set(ref _activityCount, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
     }
 
     public partial class CRMItemTypeOptFieldsEntity : BaseEntity

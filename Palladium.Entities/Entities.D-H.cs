@@ -1125,8 +1125,8 @@ namespace Palladium.Entities
     {
         private long _iD;
         public long ID { get => _iD; set => Set(ref _iD, value); }
-        private int _fieldType;
-        public int FieldType { get => _fieldType; set => Set(ref _fieldType, value); }
+        private string _fieldType;
+        public string FieldType { get => _fieldType; set => Set(ref _fieldType, value); }
     }
 
     public partial class FileEntity : BaseEntity

@@ -775,6 +775,10 @@ namespace Palladium.Entities
         public string DescriptionOrder { get => _descriptionOrder; set => Set(ref _descriptionOrder, value); }
         private ObservableCollection<InvItemDescriptionEntity> _itemDescriptionDropdownEntities;
         public ObservableCollection<InvItemDescriptionEntity> ItemDescriptionDropdownEntities { get => _itemDescriptionDropdownEntities; set => Set(ref _itemDescriptionDropdownEntities, value); }
+        private bool _isNew;
+        public bool IsNew { get => _isNew; set => Set(ref _isNew, value); }
+        private bool _isInSearch;
+        public bool IsInSearch { get => _isInSearch; set => Set(ref _isInSearch, value); }
     }
 
     public partial class InvJournalCodesEntity : BaseEntity

@@ -775,8 +775,8 @@ namespace Palladium.Entities
         public bool IsProjNotAllocAll { get => _isProjNotAllocAll; set => Set(ref _isProjNotAllocAll, value); }
         private bool _isOnAccount;
         public bool IsOnAccount { get => _isOnAccount; set => Set(ref _isOnAccount, value); }
-        private string _splitPaymentTenderTypeEntities;
-        public string SplitPaymentTenderTypeEntities { get => _splitPaymentTenderTypeEntities; set => Set(ref _splitPaymentTenderTypeEntities, value); }
+        private ObservableCollection<TenderTypesEntity> _splitPaymentTenderTypeEntities;
+        public ObservableCollection<TenderTypesEntity> SplitPaymentTenderTypeEntities { get => _splitPaymentTenderTypeEntities; set => Set(ref _splitPaymentTenderTypeEntities, value); }
         private decimal _splitPaymentCashAmount;
         public decimal SplitPaymentCashAmount { get => _splitPaymentCashAmount; set => Set(ref _splitPaymentCashAmount, value); }
         private decimal _splitPaymentChangeAmount;
@@ -903,8 +903,8 @@ namespace Palladium.Entities
         public string SoNumberInv { get => _soNumberInv; set => Set(ref _soNumberInv, value); }
         private string _selectedPaymentIndex;
         public string SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
-        private ObservableCollection<TenderTypesEntity> _selectedPayment;
-        public ObservableCollection<TenderTypesEntity> SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
+        private string _selectedPayment;
+        public string SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
         private bool _isConvertingDA;
         public bool IsConvertingDA { get => _isConvertingDA; set => Set(ref _isConvertingDA, value); }
         private bool _isERPAR;
@@ -1754,8 +1754,8 @@ namespace Palladium.Entities
     {
         private int _imageID;
         public int ImageID { get => _imageID; set => Set(ref _imageID, value); }
-        private byte _imageData;
-        public byte ImageData { get => _imageData; set => Set(ref _imageData, value); }
+        private byte[] _imageData;
+        public byte[] ImageData { get => _imageData; set => Set(ref _imageData, value); }
         private bool _isDefaultImage;
         public bool IsDefaultImage { get => _isDefaultImage; set => Set(ref _isDefaultImage, value); }
     }

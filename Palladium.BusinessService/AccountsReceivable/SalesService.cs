@@ -183,12 +183,6 @@ namespace Palladium.BusinessService.AccountsReceivable
                         SQForeign = sales.IsForeign, SQCurrency = sales.CustomerCurrencyCode, SQAmountF = sales.IsForeign ? line.Amount : 0, SQExclF = sales.IsForeign ? line.Amount - line.Tax : 0, SQTaxF = sales.IsForeign ? line.Tax : 0 });
             }
             journal.Add(receivable, Math.Abs(owed), (owed < 0) != credit, sales.DocumentNumber, dept);
-            bool paidNow = !sales.IsOnAccount && !string.IsNullOrEmpty(sales.AccountNumber) && owed != 0;
-            if (paidNow)
-            {
-                journal.Add(sales.AccountNumber, Math.Abs(owed), (owed < 0) != credit, sales.DocumentNumber, dept);
-                journal.Add(receivable, Math.Abs(owed), (owed >= 0) != credit, sales.DocumentNumber, dept);
-            }
             long journalId = journal.Post();
             decimal total = credit ? -owed : owed;
 
@@ -210,18 +204,42 @@ namespace Palladium.BusinessService.AccountsReceivable
                     SQCurrency = string.IsNullOrEmpty(sales.CustomerCurrencyCode) ? sales.PL_HomeCurrencyCode : sales.CustomerCurrencyCode, SQForeign = sales.IsForeign, SQExchange = rate, SQDue = sales.DueDate == DateTime.MinValue ? date : sales.DueDate });
             db.Execute("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, decAmount, intTransType, decAmtOwingAtTime, bitReversed, decAmountF, bitIsForeign) VALUES (@SQDate, @SQTrans, @SQTotal, @SQType, @SQTotal, 0, 0, @SQForeign)",
                 new { SQDate = date, SQTrans = trans, SQTotal = total, SQType = (int)mEnums.PL_CustTransDTType.Invoice, SQForeign = sales.IsForeign });
-            if (paidNow)
-            {
-                long pay = db.Scalar<long>("SELECT ISNULL(MAX(lngCustPayID), 0) + 1 FROM tblCustPay");
-                db.Execute("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustID, strCustName, strSource, intBankAcct, decAmount, decDeposit, bitReversed, bitReversal, strPaidBy, bitFromInvPaymt, bitPrinted) " +
-                    "VALUES (@SQPay, GETDATE(), @SQDate, @SQUser, @SQJournal, @SQCust, @SQCust, @SQDoc, @SQAccount, @SQTotal, 0, 0, 0, @SQPaidBy, 1, 0)",
-                    new { SQPay = pay, SQDate = date, SQUser = sales.UserName, SQJournal = journalId, SQCust = sales.CustName, SQDoc = sales.DocumentNumber, SQAccount = sales.AccountNumber, SQTotal = total, SQPaidBy = sales.SelectedPayment });
-                db.Execute("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, lngCustPayID, decAmount, intTransType, decAmtOwingAtTime, bitReversed, decAmountF, bitIsForeign) VALUES (@SQDate, @SQTrans, @SQPay, @SQAmount, @SQType, @SQTotal, 0, 0, 0)",
-                    new { SQDate = date, SQTrans = trans, SQPay = pay, SQAmount = -total, SQType = (int)mEnums.PL_CustTransDTType.Payment, SQTotal = total });
-                ReceiptsService.Settle(db);
-            }
+            if (!sales.IsOnAccount && !string.IsNullOrEmpty(sales.AccountNumber) && total != 0)
+                PayNow(db, sales, trans, receivable, sales.AccountNumber, total, sales.SelectedPayment, dept);
+            sales.ReceiptsHelper = sales.ReceiptsHelper ?? new ReceiptsHelper();
+            sales.ReceiptsHelper.SourceDoc = sales.DocumentNumber;
+            sales.ReceiptsHelper.CustPayID = trans;
             if (credit) KeepLastId(db, "lngCNNumber", sales.NextCNNumber);
             else KeepLastId(db, "lngInvNumber", sales.NextInvoiceNumber);
+        }
+
+        /// <summary>
+        /// Pays the document's customer transaction at once with a tender: the tender's account
+        /// debited against the receivable (a negative amount refunds), the payment kept in
+        /// tblCustPay and on the document, which is settled when nothing is left owing.
+        /// </summary>
+        internal static void PayNow(Db db, SalesHelperEntity sales, long trans, string receivable, string account, decimal amount, string tender, int dept)
+        {
+            DateTime date = sales.JournalDate ?? DateTime.Today;
+            var journal = new JournalPosting(db, date, JournalPosting.ModuleCustomers, JournalPosting.EntryReceipt, sales.DocumentNumber, sales.CustName + " - " + tender);
+            journal.Add(account, Math.Abs(amount), amount < 0, sales.DocumentNumber, dept);
+            journal.Add(receivable, Math.Abs(amount), amount >= 0, sales.DocumentNumber, dept);
+            long journalId = journal.Post();
+            long pay = db.Scalar<long>("SELECT ISNULL(MAX(lngCustPayID), 0) + 1 FROM tblCustPay");
+            db.Execute("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustID, strCustName, strSource, intBankAcct, decAmount, decDeposit, bitReversed, bitReversal, strPaidBy, bitFromInvPaymt, bitPrinted) " +
+                "VALUES (@SQPay, GETDATE(), @SQDate, @SQUser, @SQJournal, @SQCust, @SQCust, @SQDoc, @SQAccount, @SQTotal, 0, 0, 0, @SQPaidBy, 1, 0)",
+                new { SQPay = pay, SQDate = date, SQUser = sales.UserName, SQJournal = journalId, SQCust = sales.CustName, SQDoc = sales.DocumentNumber, SQAccount = account, SQTotal = amount, SQPaidBy = tender });
+            db.Execute("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, lngCustPayID, decAmount, intTransType, decAmtOwingAtTime, bitReversed, decAmountF, bitIsForeign) VALUES (@SQDate, @SQTrans, @SQPay, @SQAmount, @SQType, @SQTotal, 0, 0, 0)",
+                new { SQDate = date, SQTrans = trans, SQPay = pay, SQAmount = -amount, SQType = (int)mEnums.PL_CustTransDTType.Payment, SQTotal = amount });
+            ReceiptsService.Settle(db);
+        }
+
+        /// <summary>The receivable account the customer's documents post to (its own under control accounts, else the linked one).</summary>
+        internal static string Receivable(Db db, string customer)
+        {
+            bool controlAccounts = db.Scalar<bool>("SELECT TOP 1 ISNULL(bitAllowControlAccAR, 0) FROM tblCoOpts");
+            string own = db.Scalar<string>("SELECT intGLNumberAR FROM tblCustomers WHERE strCustName = @SQCust", new { SQCust = customer });
+            return controlAccounts && !string.IsNullOrEmpty(own) ? own : JournalPosting.LinkedAccount(db, "AR");
         }
 
         /// <summary>

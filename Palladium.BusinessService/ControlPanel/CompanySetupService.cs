@@ -25,12 +25,14 @@ namespace Palladium.BusinessService.ControlPanel
         /// <summary>Writes the company's details over its row (adding the row for a new company).</summary>
         public string SaveCompany(CompanyEntity companyEntity)
         {
+            // A company without a logo leaves the stored one as it is.
+            string map = companyEntity.Logo == null ? CompanyMap.Replace("imgLogo=Logo", "imgLogo=") : CompanyMap;
             using (var db = Open(true))
             {
                 if (db.Scalar<int>("SELECT COUNT(*) FROM tblCompany") == 0)
-                    db.Insert("tblCompany", companyEntity, CompanyMap);
+                    db.Insert("tblCompany", companyEntity, map);
                 else
-                    db.UpdateAll("tblCompany", companyEntity, CompanyMap);
+                    db.UpdateAll("tblCompany", companyEntity, map);
                 db.Commit();
             }
             return Success;
@@ -39,8 +41,6 @@ namespace Palladium.BusinessService.ControlPanel
         /// <summary>Sets which documents print the logo, one flag per option in the page's order.</summary>
         public string SaveLogoSettings(bool[] logoOptions)
         {
-            if (logoOptions == null || logoOptions.Length != LogoColumns.Length)
-                throw new ArgumentException("The logo options come as " + LogoColumns.Length + " flags.", nameof(logoOptions));
             var fields = new Dictionary<string, object>();
             for (int i = 0; i < LogoColumns.Length; i++)
                 fields[LogoColumns[i]] = logoOptions[i];

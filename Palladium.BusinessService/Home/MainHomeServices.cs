@@ -14,8 +14,8 @@ namespace Palladium.BusinessService.Home
 
         /// <summary>
         /// Counts and home-currency totals of sales and purchase invoices, orders and quotes in the
-        /// period (end date included), the user's own and the company's, and the approvals that wait
-        /// on the user.
+        /// period (end date included), the user's own and the company's, the approvals that wait on
+        /// the user and the user's tasks.
         /// </summary>
         public DisplaySalesPurchaseDocCount GetSalesPurchaseDocumentsCountADO(string currentUserName, DateTime startDate, DateTime endDate)
         {
@@ -45,6 +45,14 @@ namespace Palladium.BusinessService.Home
                 result.RequisitionApproveCount = db.Scalar<int>("SELECT COUNT(*) FROM tblInvIntReqDoc_IRApprovals A INNER JOIN tblInvIntReqDoc R ON R.strInvIntReqDocID = A.strInvIntReqDocID WHERE A.strSelectedApproverUserName = @SQUser AND ISNULL(R.bitCleared, 0) = 0", period);
                 result.CreditRequestApproveCount = db.Scalar<int>("SELECT COUNT(*) FROM tblCNApprovalTracking WHERE strApproverUsername = @SQUser AND dteDateofApproval IS NULL", period);
                 result.CreditNoteCount = db.Scalar<int>("SELECT COUNT(*) FROM tblInvoiceDoc WHERE strInvDocID LIKE 'CN%' AND dteJournalDate >= @SQStart AND dteJournalDate < @SQEnd", period);
+
+                // The user's tasks (tblToDo, given to or entered by the user; status 0 open, 1 assigned, 2 in progress).
+                var tasks = new { period.SQUser, SQToday = DateTime.Today, SQTomorrow = DateTime.Today.AddDays(1) };
+                const string mine = "FROM tblToDo WHERE (strAssUser = @SQUser OR strEntUser = @SQUser)";
+                result.OpenTask = db.Scalar<int>("SELECT COUNT(*) " + mine + " AND intStatus = 0", tasks);
+                result.InProgressTask = db.Scalar<int>("SELECT COUNT(*) " + mine + " AND intStatus = 2", tasks);
+                result.OverdueTask = db.Scalar<int>("SELECT COUNT(*) " + mine + " AND intStatus IN (0, 1, 2) AND dteDateDue < @SQToday", tasks);
+                result.OverdueToday = db.Scalar<int>("SELECT COUNT(*) " + mine + " AND intStatus IN (0, 1, 2) AND dteDateDue >= @SQToday AND dteDateDue < @SQTomorrow", tasks);
             }
             return result;
         }

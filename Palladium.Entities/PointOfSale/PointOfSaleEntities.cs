@@ -347,8 +347,8 @@ namespace Palladium.Entities.PointOfSale
         public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
         private ObservableCollection<DepositSlipsDEntity> _cashTabData;
         public ObservableCollection<DepositSlipsDEntity> CashTabData { get => _cashTabData; set => Set(ref _cashTabData, value); }
-        private ObservableCollection<TenderTypesEntity> _tenderTypesEntities;
-        public ObservableCollection<TenderTypesEntity> TenderTypesEntities { get => _tenderTypesEntities; set => Set(ref _tenderTypesEntities, value); }
+        private ObservableCollection<POSDrsSplitPmtEntity> _tenderTypesEntities;
+        public ObservableCollection<POSDrsSplitPmtEntity> TenderTypesEntities { get => _tenderTypesEntities; set => Set(ref _tenderTypesEntities, value); }
         private string _reasonNotesText;
         public string ReasonNotesText { get => _reasonNotesText; set => Set(ref _reasonNotesText, value); }
         private decimal _openBal;
@@ -399,8 +399,8 @@ namespace Palladium.Entities.PointOfSale
         public string Department { get => _department; set => Set(ref _department, value); }
         private bool _pL_DepartmentsEnabled;
         public bool PL_DepartmentsEnabled { get => _pL_DepartmentsEnabled; set => Set(ref _pL_DepartmentsEnabled, value); }
-        private string _pOSDrTenderTypesEntityList;
-        public string pOSDrTenderTypesEntityList { get => _pOSDrTenderTypesEntityList; set => Set(ref _pOSDrTenderTypesEntityList, value); }
+        private List<POSDrTenderTypesEntity> _pOSDrTenderTypesEntityList;
+        public List<POSDrTenderTypesEntity> pOSDrTenderTypesEntityList { get => _pOSDrTenderTypesEntityList; set => Set(ref _pOSDrTenderTypesEntityList, value); }
     }
 
     public partial class POSDrawerGroupEntity : BaseEntity

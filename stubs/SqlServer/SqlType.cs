@@ -337,10 +337,10 @@ sealed class SqlType
     /// <summary>Reads a parameter's TYPE_INFO and value from an RPC request.</summary>
     public static (SqlType, object) ReadParameter(TdsReader r) => ReadValue(r, ReadTypeInfo(r));
 
-    public sealed class TypeInfo { public byte Tag; public int Max, Precision, Scale; public string TypeName; public List<TypeInfo> Columns; public List<bool> Defaults; }
+    public sealed class TypeInfo { public byte Tag; public int Max, Precision, Scale; public List<TypeInfo> Columns; public List<bool> Defaults; }
 
     /// <summary>The rows of a table-valued parameter, in the order of the table type's columns.</summary>
-    public sealed class TableRows : List<object[]> { public string TypeName; }
+    public sealed class TableRows : List<object[]> { }
 
     /// <summary>TYPE_INFO as RPC parameters and bulk-load column metadata carry it.</summary>
     public static TypeInfo ReadTypeInfo(TdsReader r)
@@ -371,7 +371,7 @@ sealed class SqlType
             {
                 // TVP_TYPE_INFO: database, schema and type name (empty when the client names none),
                 // then the column metadata (0xFFFF for a null table) and the optional ordering tokens.
-                r.BVarChar(); r.BVarChar(); ti.TypeName = r.BVarChar();
+                r.BVarChar(); r.BVarChar(); r.BVarChar();
                 ti.Columns = new List<TypeInfo>();
                 ti.Defaults = new List<bool>();
                 int n = r.UShort();
@@ -405,7 +405,7 @@ sealed class SqlType
         {
             case 0xF3:
             {
-                var rows = new TableRows { TypeName = ti.TypeName };
+                var rows = new TableRows();
                 while (r.Byte() == 0x01)
                 {
                     var row = new object[ti.Columns.Count];

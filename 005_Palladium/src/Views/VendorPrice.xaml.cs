@@ -27,7 +27,7 @@ namespace Palladium.Views
         #region PrivateMethods
         private void VendorPriceViewModel_EventOpenLookUpClick(VendorPriceViewModel.ModuleType emodule)
         {
-            if (emodule == VendorPriceViewModel.ModuleType.Inventory)
+            if (emodule == VendorPriceViewModel.ModuleType.AP)
             {
                 // Inventory lookup searches all inventory types, with no preset filter.
                 InventoryPickerViewModel inventoryPickerViewModel = new InventoryPickerViewModel(Common.Enums.InventoryTypeFind.ALL, "", "", false);

@@ -142,6 +142,37 @@ namespace Palladium.ViewModels.HelperClasses
 
         }
         #endregion
+        #region Forgot password
+        /// <summary>
+        /// The text of the forgot-password mail: the token the user enters on the login screen to set a
+        /// new password.
+        /// </summary>
+        public string GetForgotPasswordMail(string fullName, string token)
+        {
+            return "Dear " + fullName + "," + Environment.NewLine + Environment.NewLine +
+                "A new password was requested for your Palladium Accounting login." + Environment.NewLine +
+                "Enter this token on the login screen to choose it: " + token + Environment.NewLine + Environment.NewLine +
+                "If you did not ask for it, you can ignore this mail.";
+        }
+
+        /// <summary>
+        /// Sends a plain mail straight away (no preview) with the company's mail settings, read first;
+        /// 1 when it went, 0 when it could not be sent.
+        /// </summary>
+        public int SendPlainMail(string emailTo, string body, string subject)
+        {
+            try
+            {
+                Task.Run(() => GetCompanyOptions()).Wait();
+                SendMail(emailTo, subject, body, "", new List<string>(), "True");
+                return 1;
+            }
+            catch (Exception)
+            {
+                return 0;
+            }
+        }
+        #endregion
         #region SendMail
         /// <summary>
         /// Check to see if outlook email or mail server should be used, set the parameters, then send email through user's email

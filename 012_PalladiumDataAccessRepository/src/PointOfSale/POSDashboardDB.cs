@@ -1,14 +1,10 @@
 using Palladium.BusinessService.PointOfSale;
 using Palladium.Common;
 using Palladium.Common.Enums;
-using Palladium.Common.POS;
 using Palladium.Common.Services;
-using Palladium.DataAccess.Repository.Common;
 using Palladium.Entities;
 using Palladium.Entities.AutoComplete;
-using Palladium.Entities.Checkout;
 using Palladium.Entities.PointOfSale;
-using Palladium.Entities.PointOfSale.ConversionFreeHand;
 using System;
 using System.Collections;
 using System.Collections.Generic;

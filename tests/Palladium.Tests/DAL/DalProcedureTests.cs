@@ -110,6 +110,30 @@ namespace Palladium.Tests.Dal
         }
 
         [Fact]
+        public void RenumberingRolledBackWithItsTransactionLeavesTheOldNumbers()
+        {
+            // The segment screens roll the whole renumbering back when a later step fails.
+            Run("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType) VALUES ('4000', 'Sales', 4)");
+            var table = new DataTable();
+            foreach (var name in new[] { "intGLNumber", "strDesc" }) table.Columns.Add(name, typeof(string));
+            foreach (var name in new[] { "intAccType", "intGroupCode", "intAccClass" }) table.Columns.Add(name, typeof(int));
+            table.Columns.Add("strOldGLNumber", typeof(string));
+            table.Rows.Add("4000-01", "Sales shop", 4, 0, 30, "4000");
+
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                using (var tr = cn.BeginTransaction())
+                {
+                    _dal.AccountNumbers_Update(table, cn, tr);
+                    tr.Rollback();
+                }
+            }
+
+            Assert.Equal("Sales", Scalar("SELECT strDesc FROM tblAccounts WHERE intGLNumber = '4000'"));
+        }
+
+        [Fact]
         public void InvoicesAndPODsReadWithTheTypesTheirReadersNeed()
         {
             Run("INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('C1', 'Customer one');" +

@@ -20931,3 +20931,530 @@ CREATE TABLE [dbo].[tblSalesDocBOM] (
     CONSTRAINT [PK_tblSalesDocBOM] PRIMARY KEY ([strDocID], [strDocType], [intMainLineNo], [intLineNo])
 )
 GO
+
+-- ===================== Workshop: field types, serviceable item types, owners, serviceable items, job templates, workshop documents =====================
+-- The workshop tables name their columns as the workshop entities name their properties, as the
+-- main program's SQL on tblWSProcessDoc/tblWSProcessDocDT reads them (ProcessDocID, CustomerCode,
+-- Cleared, JobStatusType, PartNumber, QtyRemaining …).
+
+-- The kinds of user-defined field the workshop and CRM forms offer (3 is a drop-down list).
+CREATE TABLE [dbo].[tblFieldTypeMaster] (
+    [ID] bigint NOT NULL PRIMARY KEY,
+    [FieldType] nvarchar(100) NOT NULL
+)
+GO
+INSERT INTO [dbo].[tblFieldTypeMaster] ([ID], [FieldType]) VALUES (1, 'Text'), (2, 'Number'), (3, 'List'), (4, 'Date'), (5, 'Yes/No')
+GO
+
+CREATE TABLE [dbo].[tblWSServiceableItemTypes] (
+    [ServiceableItemTypeId] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ServiceableItemTypeCode] nvarchar(100) NOT NULL,
+    [ServiceableItemTypeDescription] nvarchar(255) NULL,
+    [FrequencyOfService] decimal(19,4) NULL DEFAULT 0,
+    [IsInactive] bit NULL DEFAULT 0,
+    [CreatedBy] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [UpdatedDate] datetime NULL
+)
+GO
+
+-- The optional fields a serviceable item type asks for, and their values on each item.
+CREATE TABLE [dbo].[tblWSServiceableItemTypeOptFields] (
+    [FieldId] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ServiceableItemTypeId] bigint NOT NULL,
+    [Description] nvarchar(255) NULL,
+    [FieldType] int NULL,
+    [ItemList] nvarchar(max) NULL,
+    [IsMandatory] bit NULL DEFAULT 0,
+    [DisplayOrder] int NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWSServiceableItemOptFieldValues] (
+    [ServiceableItemCode] nvarchar(100) NOT NULL,
+    [FieldId] bigint NOT NULL,
+    [Value] nvarchar(max) NULL
+)
+GO
+
+-- The owners of serviceable items (OwnerEntity).
+CREATE TABLE [dbo].[tblWSOwners] (
+    [OwnerName] nvarchar(255) NOT NULL PRIMARY KEY,
+    [OwnerDesc] nvarchar(255) NULL,
+    [Country] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL,
+    [Phone] nvarchar(255) NULL,
+    [Street1] nvarchar(255) NULL,
+    [Street2] nvarchar(255) NULL,
+    [Suburb] nvarchar(255) NULL,
+    [City] nvarchar(255) NULL,
+    [Province] nvarchar(255) NULL,
+    [Postal] nvarchar(255) NULL,
+    [Inactive] bit NULL DEFAULT 0,
+    [Mobile] nvarchar(255) NULL,
+    [Fax] nvarchar(255) NULL,
+    [VatRegNo] nvarchar(255) NULL,
+    [DateUpdated] datetime NULL
+)
+GO
+
+-- The serviceable items (ServiceableItemsEntity); the owner's and customer's details are read from their records.
+CREATE TABLE [dbo].[tblWSServiceableItems] (
+    [IsInternalAsset] bit NULL DEFAULT 0,
+    [ServiceableItemName] nvarchar(255) NULL,
+    [ServiceableItemCode] nvarchar(100) NOT NULL PRIMARY KEY,
+    [AssetNumber] nvarchar(255) NULL,
+    [AssetServiceCostAccount] nvarchar(255) NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [OwnerCode] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [ServiceableItemTypeId] bigint NULL,
+    [ServiceableItemDescription] nvarchar(255) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [LastServiceDate] datetime NULL,
+    [NextServiceDate] datetime NULL,
+    [ShipTo] nvarchar(255) NULL,
+    [AddInfo] nvarchar(max) NULL,
+    [CreatedBy] nvarchar(255) NULL
+)
+GO
+
+-- Job templates (JobTemplateEntity) and their lines (JobTemplateDTEntity).
+CREATE TABLE [dbo].[tblWSJobTemplate] (
+    [JobTemplateID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [JobTemplateCode] nvarchar(255) NULL,
+    [ServiceableItemTypeCode] nvarchar(255) NULL,
+    [JobTemplateDescription] nvarchar(255) NULL,
+    [FrequencyOfService] decimal(19,4) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [CreatedDate] datetime NULL,
+    [Notes] nvarchar(max) NULL,
+    [InventoryTotal] decimal(19,4) NULL,
+    [LabourTotal] decimal(19,4) NULL,
+    [BuyOutsTotal] decimal(19,4) NULL,
+    [RecoveryTotal] decimal(19,4) NULL,
+    [Total] decimal(19,4) NULL,
+    [InventoryTotalF] decimal(19,4) NULL,
+    [LabourTotalF] decimal(19,4) NULL,
+    [BuyOutsTotalF] decimal(19,4) NULL,
+    [RecoveryTotalF] decimal(19,4) NULL,
+    [TotalF] decimal(19,4) NULL,
+    [CreatedBy] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWSJobTemplateDT] (
+    [PartNumber] nvarchar(255) NULL,
+    [ItemType] int NULL,
+    [Qty] decimal(19,4) NULL,
+    [LineDiscPerc] decimal(19,4) NULL,
+    [Unit] nvarchar(255) NULL,
+    [Amount] decimal(19,4) NULL,
+    [Location] nvarchar(255) NULL,
+    [PartDesc] nvarchar(255) NULL,
+    [Price] decimal(19,4) NULL,
+    [LineNo] int NULL,
+    [LineDiscAmt] decimal(19,4) NULL,
+    [Currency] nvarchar(255) NULL,
+    [IsForeign] bit NULL DEFAULT 0,
+    [LineDiscAmtF] decimal(19,4) NULL,
+    [CreatedBy] nvarchar(255) NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [BuyoutCost] decimal(19,4) NULL,
+    [JobTemplateID] bigint NOT NULL
+)
+GO
+
+-- Workshop documents (ProcessDocEntity; JobStatusType as the main program reads it) and their lines (ProcessDocDTEntity).
+CREATE TABLE [dbo].[tblWSProcessDoc] (
+    [ProcessDocID] nvarchar(255) NULL,
+    [Dept] int NULL,
+    [SalesName] nvarchar(255) NULL,
+    [RequiredDate] datetime NULL,
+    [DelMethodCode] nvarchar(255) NULL,
+    [StatusTypeCode] nvarchar(255) NULL,
+    [OwnerCode] nvarchar(255) NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [Technician] nvarchar(255) NULL,
+    [DocumentDate] datetime NULL,
+    [DiscPerc] decimal(19,4) NULL,
+    [ReferenceNumber] nvarchar(255) NULL,
+    [Notes] nvarchar(max) NULL,
+    [ServiceableItemCode] nvarchar(255) NULL,
+    [Total] decimal(19,4) NULL,
+    [AddInfo] nvarchar(max) NULL,
+    [SubTotal] decimal(19,4) NULL,
+    [DiscAmt] decimal(19,4) NULL,
+    [VAT] decimal(19,4) NULL,
+    [DeliveryCost] decimal(19,4) NULL,
+    [SubTotalF] decimal(19,4) NULL,
+    [DiscAmtF] decimal(19,4) NULL,
+    [VATF] decimal(19,4) NULL,
+    [TotalF] decimal(19,4) NULL,
+    [Exchange] decimal(19,4) NULL,
+    [DeliveryCostF] decimal(19,4) NULL,
+    [IsInternalAsset] bit NULL DEFAULT 0,
+    [IsForeign] bit NULL DEFAULT 0,
+    [TotalWeight] decimal(19,4) NULL,
+    [TotalVolWeight] decimal(19,4) NULL,
+    [ServiceableItemName] nvarchar(255) NULL,
+    [Term] nvarchar(255) NULL,
+    [JobTemplateID] bigint NULL,
+    [QuoteDocID] nvarchar(255) NULL,
+    [Cleared] bit NULL DEFAULT 0,
+    [AssetNumber] nvarchar(255) NULL,
+    [AssetServiceCostAccount] nvarchar(255) NULL,
+    [SystemDate] datetime NULL,
+    [Currency] nvarchar(255) NULL,
+    [InventoryTotal] decimal(19,4) NULL,
+    [LabourTotal] decimal(19,4) NULL,
+    [BuyOutsTotal] decimal(19,4) NULL,
+    [RecoveryTotal] decimal(19,4) NULL,
+    [VATNo] nvarchar(255) NULL,
+    [ShipTo] nvarchar(255) NULL,
+    [UserName] nvarchar(255) NULL,
+    [JournalDate] datetime NULL,
+    [DocType] int NULL,
+    [InventoryTotalF] decimal(19,4) NULL,
+    [LabourTotalF] decimal(19,4) NULL,
+    [BuyOutsTotalF] decimal(19,4) NULL,
+    [RecoveryTotalF] decimal(19,4) NULL,
+    [Printed] bit NULL DEFAULT 0,
+    [Emailed] bit NULL DEFAULT 0,
+    [RevisionNumber] int NULL,
+    [SubFormated] nvarchar(255) NULL,
+    [VATFormatted] nvarchar(255) NULL,
+    [TotFormatted] nvarchar(255) NULL,
+    [DiscFormatted] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedDate] datetime NULL,
+    [CreatedBy] nvarchar(255) NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [StartTime] datetime NULL,
+    [EndTime] datetime NULL,
+    [Subject] nvarchar(255) NULL,
+    [Location] nvarchar(255) NULL,
+    [TemplateCode] nvarchar(255) NULL,
+    [JobStatus] int NULL,
+    [LPO] nvarchar(255) NULL,
+    [JobTemplateCode] nvarchar(255) NULL,
+    [JobStatusType] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWSProcessDocDT] (
+    [AutoBuildLRC] decimal(19,4) NULL,
+    [TaxCode] nvarchar(255) NULL,
+    [JobQty] decimal(19,4) NULL,
+    [PartNumber] nvarchar(255) NULL,
+    [QuotedQty] decimal(19,4) NULL,
+    [PriceEaInc] decimal(19,4) NULL,
+    [AutoBuildMALocDef] decimal(19,4) NULL,
+    [AutoBuildMALocation] decimal(19,4) NULL,
+    [AutoBuildMAMain] decimal(19,4) NULL,
+    [SellFromStock] decimal(19,4) NULL,
+    [LineNo] int NULL,
+    [EaIncTaxF] decimal(19,4) NULL,
+    [LineTaxAmt] decimal(19,4) NULL,
+    [SalesName] nvarchar(255) NULL,
+    [PartDesc] nvarchar(255) NULL,
+    [LineTaxAmtF] decimal(19,4) NULL,
+    [TaxObj] nvarchar(255) NULL,
+    [BillingMethod] int NULL,
+    [TransactionFieldID] int NULL,
+    [LineTotInc] decimal(19,4) NULL,
+    [ItemType] int NULL,
+    [LineDiscPerc] decimal(19,4) NULL,
+    [Location] nvarchar(255) NULL,
+    [IsDelCost] bit NULL DEFAULT 0,
+    [IsInvSerialType] bit NULL DEFAULT 0,
+    [LineDiscAmt] decimal(19,4) NULL,
+    [StandardCost] decimal(19,4) NULL,
+    [Unit] nvarchar(255) NULL,
+    [LineDiscAmtF] decimal(19,4) NULL,
+    [BinId] nvarchar(255) NULL,
+    [BinCode] nvarchar(255) NULL,
+    [TotIncTaxF] decimal(19,4) NULL,
+    [IsDiscountTax] bit NULL DEFAULT 0,
+    [StockQtyRemain] decimal(19,4) NULL,
+    [PartExtendedDesc] nvarchar(255) NULL,
+    [BuyoutCost] decimal(19,4) NULL,
+    [ItemWeight] decimal(19,4) NULL,
+    [VolumetricWeight] decimal(19,4) NULL,
+    [AutoBuildSC] decimal(19,4) NULL,
+    [IsAutoBuildSameLoc] bit NULL DEFAULT 0,
+    [PriceEaExc] decimal(19,4) NULL,
+    [QtyRemaining] decimal(19,4) NULL,
+    [LineTotExc] decimal(19,4) NULL,
+    [PriceEaExcF] decimal(19,4) NULL,
+    [LineTotExcF] decimal(19,4) NULL,
+    [UnitOfMeasure] nvarchar(255) NULL,
+    [GPCalc] decimal(19,4) NULL,
+    [ProcessDocID] nvarchar(255) NULL,
+    [LastPPUnit] decimal(19,4) NULL,
+    [ProcessDocDTID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [IsAutoBuild] bit NULL DEFAULT 0,
+    [StockQty] decimal(19,4) NULL,
+    [ProjNumber] nvarchar(255) NULL,
+    [UsedQty] decimal(19,4) NULL,
+    [QtyFromReqvisition] decimal(19,4) NULL,
+    [Currency] nvarchar(255) NULL,
+    [IsForeign] bit NULL DEFAULT 0,
+    [StockUnit] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedDate] datetime NULL,
+    [CreatedBy] nvarchar(255) NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [BinLocation] nvarchar(255) NULL,
+    [InvoicedQty] decimal(19,4) NULL,
+    [DocLineNumber] nvarchar(255) NULL,
+    [EntID] int NULL,
+    [Qty] decimal(19,4) NULL,
+    [RevisionNumber] int NULL
+)
+GO
+
+
+-- A serviceable item's pictures, and the last serviceable item number given (tblLastIDs).
+CREATE TABLE [dbo].[tblWSServiceableItemImg] (
+    [ImageID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ServiceableItemCode] nvarchar(100) NOT NULL,
+    [ImageData] varbinary(max) NULL,
+    [IsDefaultImage] bit NULL DEFAULT 0
+)
+GO
+ALTER TABLE [dbo].[tblLastIDs] ADD [lngSINumber] bigint NULL
+GO
+
+CREATE TABLE [dbo].[tblOfflineDrawersDT] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strDrawerData] nvarchar(max) NULL,
+    [strDrawerActionType] nvarchar(50) NULL,
+    [intSyncStatus] int NULL DEFAULT 0,
+    [strErrorMessage] nvarchar(max) NULL,
+    [intSyncErrorCode] int NULL,
+    [strSyncDrawerName] nvarchar(100) NULL,
+    [intSyncErrorType] int NULL,
+    [bitRequiredAdminAction] bit NULL DEFAULT 0,
+    [strDisplayErrorMessage] nvarchar(max) NULL,
+    [dteCreated] datetime NULL
+)
+GO
+
+-- A drawer's customer, location, petty cash, over/short account and terminal; a session's cash tender and who assigned it
+ALTER TABLE [dbo].[tblPOSDr] ADD [strCustName] nvarchar(255) NULL, [strLocName] nvarchar(255) NULL, [decPettyCash] decimal(19,4) NULL DEFAULT 0, [intOverShortAcct] nvarchar(50) NULL, [intOfflineTerminalId] int NULL
+GO
+
+ALTER TABLE [dbo].[tblPOSDrs] ADD [strCashTender] nvarchar(100) NULL, [bitAllowChangeUsers] bit NULL DEFAULT 0, [strCreateUser] nvarchar(100) NULL
+GO
+
+-- ===================== Attached documents (009 FileIcons / PODFileIcons) =====================
+-- One stored document by its id.
+CREATE PROCEDURE [dbo].[prDocuments_Select]
+    @lngDocumentID bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngDocumentID], [strDocumentNumber], [strFileName], [strDescription], [strExtension], [varFile],
+        [dteModified], [strType], [intSize], [strUserName], CAST(ISNULL([bitEnc], 0) AS bit) AS [bitEnc], [intAttachOn]
+    FROM [dbo].[tblDocuments] WHERE [lngDocumentID] = @lngDocumentID;
+END
+GO
+
+-- Every stored document, as prDocuments_Select gives one.
+CREATE PROCEDURE [dbo].[prDocuments_SelectAll]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [lngDocumentID], [strDocumentNumber], [strFileName], [strDescription], [strExtension], [varFile],
+        [dteModified], [strType], [intSize], [strUserName], CAST(ISNULL([bitEnc], 0) AS bit) AS [bitEnc], [intAttachOn]
+    FROM [dbo].[tblDocuments] ORDER BY [lngDocumentID];
+END
+GO
+
+-- CRM activity groups, who may use each, the activities of each group and the fields each group's
+-- activities carry.
+CREATE TABLE [dbo].[tblCRMActivityGroups] (
+    [strActivityGroupName] nvarchar(100) NOT NULL PRIMARY KEY,
+    [strActivityGroupDescription] nvarchar(255) NULL,
+    [bitSalesGroup] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strCreatedUser] nvarchar(255) NULL,
+    [dteCreatedDate] datetime NULL,
+    [strUpdatedUser] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActivityGroupUsers] (
+    [strActivityGroupName] nvarchar(100) NOT NULL,
+    [strUserName] nvarchar(255) NOT NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActivities] (
+    [strActivityName] nvarchar(100) NOT NULL,
+    [strActivityGroupName] nvarchar(100) NOT NULL,
+    [strActivityDescription] nvarchar(255) NULL,
+    [decSalesPipelinePercentage] decimal(19,4) NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [strCreatedUser] nvarchar(255) NULL,
+    [dteCreatedDate] datetime NULL,
+    [strUpdatedUser] nvarchar(255) NULL,
+    [dteUpdatedDate] datetime NULL,
+    CONSTRAINT [PK_tblCRMActivities] PRIMARY KEY ([strActivityName], [strActivityGroupName])
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActivityGroupFields] (
+    [FieldId] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strActivityGroupName] nvarchar(100) NOT NULL,
+    [Description] nvarchar(255) NULL,
+    [FieldType] int NULL,
+    [ItemList] nvarchar(max) NULL,
+    [IsMandatory] bit NULL DEFAULT 0,
+    [IsInactive] bit NULL DEFAULT 0,
+    [DisplayOrder] int NULL,
+    [CreatedBy] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [UpdatedDate] datetime NULL
+)
+GO
+
+-- The CRM activities logged against customers, vendors, items and prospects (CRMActivityEntity).
+CREATE TABLE [dbo].[tblCRMActivity] (
+    [ActivityID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ActivityName] nvarchar(255) NULL,
+    [ActivityGroupName] nvarchar(255) NULL,
+    [ActivityCreatedUser] nvarchar(255) NULL,
+    [CustomerNumber] nvarchar(255) NULL,
+    [ActivityStatus] nvarchar(255) NULL,
+    [ActivityDueDate] datetime NULL,
+    [VendorNumber] nvarchar(255) NULL,
+    [InventoryItemNumber] nvarchar(255) NULL,
+    [CustomerContactNo] nvarchar(255) NULL,
+    [VendorContactNo] nvarchar(255) NULL,
+    [ActivityDescription] nvarchar(max) NULL,
+    [ActivityCreatedDate] datetime NULL,
+    [Latitude] float NULL,
+    [Longitude] float NULL,
+    [ActivityPriority] nvarchar(255) NULL,
+    [IsNotifyOwnerofActions] bit NULL DEFAULT 0,
+    [TransactionType] tinyint NULL,
+    [IsNotifyGroupofActivity] bit NULL DEFAULT 0,
+    [SalesPipelinePercentage] decimal(19,4) NULL,
+    [ProjectNumber] nvarchar(255) NULL,
+    [TransactionNumber] nvarchar(255) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [ValueText] decimal(19,4) NULL,
+    [CustomerProspect] int NULL,
+    [ProsName] nvarchar(255) NULL,
+    [ProsCompanyName] nvarchar(255) NULL,
+    [CreatedUser] nvarchar(255) NULL,
+    [CRMItemTypeOptFieldsEntities] nvarchar(max) NULL,
+    [UpdatedUser] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedDate] datetime NULL
+)
+GO
+
+
+-- The actions taken on CRM activities (CRMActivityActionEntity), notes kept on customers from them,
+-- the values of the group fields on each activity and the texts of the CRM notifications (one row).
+CREATE TABLE [dbo].[tblCRMActivityActions] (
+    [ActionDescription] nvarchar(max) NULL,
+    [AssignTo] nvarchar(255) NULL,
+    [ActionType] nvarchar(255) NULL,
+    [ActivityActionID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ActivityID] bigint NULL,
+    [ActionStatus] nvarchar(255) NULL,
+    [DueDate] datetime NULL,
+    [CreatedUser] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [SignText] nvarchar(max) NULL,
+    [UpdateDate] datetime NULL,
+    [UpdatedUser] nvarchar(255) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [IsActionReopened] bit NULL DEFAULT 0,
+    [IsNotifyOnSalesDocuments] bit NULL DEFAULT 0,
+    [ActionReopenedUserName] nvarchar(255) NULL,
+    [IsCalendar] bit NULL DEFAULT 0,
+    [StartTime] datetime NULL,
+    [EndTime] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMCustomerNotes] (
+    [ActivityActionId] int NULL,
+    [ActivityID] bigint NULL,
+    [CustomerNote] nvarchar(max) NULL,
+    [UserName] nvarchar(255) NULL,
+    [PoupModule] nvarchar(255) NULL,
+    [CustomerName] nvarchar(255) NULL,
+    [IsRead] bit NULL DEFAULT 0,
+    [NoteID] int IDENTITY(1,1) NOT NULL PRIMARY KEY
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActivityFieldValues] (
+    [ActivityID] bigint NOT NULL,
+    [FieldId] bigint NOT NULL,
+    [Value] nvarchar(max) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMNotificationSettings] (
+    [IsActivateCRMNotification] bit NULL DEFAULT 0,
+    [ActionNotification] nvarchar(max) NULL,
+    [ActivityNotification] nvarchar(max) NULL,
+    [ActionAssignedNotification] nvarchar(max) NULL,
+    [EmailActionNotification] nvarchar(max) NULL
+)
+GO
+
+
+CREATE TABLE [dbo].[tblOfflineOrderAndQuoteDT] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strInvoiceData] nvarchar(max) NULL,
+    [strDocumentType] nvarchar(50) NULL,
+    [intSyncStatus] int NULL DEFAULT 0,
+    [strErrorMessage] nvarchar(max) NULL,
+    [intSyncErrorCode] int NULL,
+    [strSyncDocID] nvarchar(100) NULL,
+    [intSyncErrorType] int NULL,
+    [bitRequiredAdminAction] bit NULL DEFAULT 0,
+    [strDisplayErrorMessage] nvarchar(max) NULL,
+    [intSyncAttempts] int NULL DEFAULT 0,
+    [dteCreated] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblOfflineChangeUserDT] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strChangeUserData] nvarchar(max) NULL,
+    [intSyncStatus] int NULL DEFAULT 0,
+    [strErrorMessage] nvarchar(max) NULL,
+    [dteCreated] datetime NULL
+)
+GO
+
+-- Why a terminal's kept sale or receipt could not be sent on
+ALTER TABLE [dbo].[tblOfflineInvoiceDT] ADD [intSyncErrorCode] int NULL, [strSyncDocID] nvarchar(100) NULL, [intSyncErrorType] int NULL, [bitRequiredAdminAction] bit NULL DEFAULT 0, [strDisplayErrorMessage] nvarchar(max) NULL, [intSyncAttempts] int NULL DEFAULT 0
+GO
+
+ALTER TABLE [dbo].[tblOfflineReceiptsDT] ADD [intSyncErrorCode] int NULL, [strSyncDocID] nvarchar(100) NULL, [intSyncErrorType] int NULL, [bitRequiredAdminAction] bit NULL DEFAULT 0, [strDisplayErrorMessage] nvarchar(max) NULL, [intSyncAttempts] int NULL DEFAULT 0
+GO
+
+-- The e-mail a POS invoice went to; a customer's tax payer number; the drawer session a lay-by was taken in
+ALTER TABLE [dbo].[tblInvoiceDoc] ADD [strEmail] nvarchar(255) NULL, [bitNewsSubscribed] bit NULL DEFAULT 0
+GO
+
+ALTER TABLE [dbo].[tblCustomers] ADD [strCustomerTPIN] nvarchar(100) NULL
+GO
+
+ALTER TABLE [dbo].[tblOrderDoc] ADD [uidSessionID] uniqueidentifier NULL
+GO

@@ -1,7 +1,7 @@
 using GalaSoft.MvvmLight.Messaging;
 using Palladium.CustomControls;
 using Palladium.Entities;
-using Palladium.ViewModels.ViewModels.Inventory.Processing;
+using Palladium.ViewModels.ViewModels.Inventory;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

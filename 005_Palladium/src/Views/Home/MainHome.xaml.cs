@@ -1,6 +1,7 @@
 using DevExpress.Xpf.Core;
 using DevExpress.Xpf.Scheduling;
 using Palladium.CustomControls;
+using Palladium.ViewModels;
 using Palladium.ViewModels.CRM;
 using Palladium.ViewModels.Home;
 using Palladium.ViewModels.ViewModels.Home;

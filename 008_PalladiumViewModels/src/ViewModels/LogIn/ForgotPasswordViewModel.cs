@@ -7,6 +7,7 @@ using System;
 using System.Security.Cryptography;
 using System.Windows.Forms;
 using Palladium.CustomControls;
+using Palladium.ViewModels.HelperClasses;
 
 namespace Palladium.ViewModels.ViewModels.LogIn
 {

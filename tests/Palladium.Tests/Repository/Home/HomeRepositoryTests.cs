@@ -35,12 +35,14 @@ namespace Palladium.Tests.Repository.Home
         public async Task DocumentCountsSplitTheUsersOwnFromTheCompanys()
         {
             Run("INSERT INTO tblInvoiceDoc (strInvDocID, dteJournalDate, strUserName, decTotal) VALUES ('IN1', '2026-03-02', 'Ann', 100), ('IN2', '2026-03-05', 'Bob', 50), ('IN3', '2026-04-01', 'Ann', 7);" +
-                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, dteJournalDate, strUserName, decTotal) VALUES ('SO1', 1, '2026-03-03', 'Ann', 30), ('SQ1', 2, '2026-03-03', 'Bob', 20)");
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, dteJournalDate, strUserName, decTotal) VALUES ('SO1', 1, '2026-03-03', 'Ann', 30), ('SQ1', 2, '2026-03-03', 'Bob', 20);" +
+                "INSERT INTO tblToDo (strTitle, strAssUser, strEntUser, intStatus, dteDateDue) VALUES ('a', 'Ann', 'Bob', 0, '2000-01-01'), ('b', 'Bob', 'Ann', 2, '2999-01-01'), ('c', 'Bob', 'Bob', 0, '2000-01-01')");
 
             var counts = await new MainHomeDB().GetSalesPurchaseDocumentsCount("Ann", new DateTime(2026, 3, 1), new DateTime(2026, 3, 31));
 
             Assert.Equal(("1", 100m, "2", 150m), (counts.SalesInvoiceCount, counts.SalesInvoiceAmount, counts.SalesInvoiceTotalCount, counts.SalesInvoiceTotalAmount));
             Assert.Equal(("1", "1", "0", "1"), (counts.SalesOrderCount, counts.SalesOrderTotalCount, counts.SalesQuoteCount, counts.SalesQuoteTotalCount));
+            Assert.Equal((1, 1, 1), (counts.OpenTask, counts.InProgressTask, counts.OverdueTask));
         }
 
         [Fact]

@@ -1,0 +1,319 @@
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.Linq;
+using Palladium.Common.Enums;
+using Palladium.Entities;
+using Palladium.Entities.Workshop;
+using Palladium.BusinessService.Workshop.Interface;
+
+namespace Palladium.BusinessService
+{
+    /// <summary>What several workshop forms share: a type's optional fields and the next serviceable item number.</summary>
+    public class CommonWorkshopService : ServiceBase
+    {
+        public IEnumerable<ServiceableItemTypeOptFieldsEntity> GetServiceableItemTypeOptFieldsFromCode(long serviceableItemId)
+        {
+            return Query<ServiceableItemTypeOptFieldsEntity>("SELECT * FROM tblWSServiceableItemTypeOptFields WHERE ServiceableItemTypeId = @SQId ORDER BY DisplayOrder, FieldId", new { SQId = serviceableItemId });
+        }
+
+        /// <summary>The number the next serviceable item gets (one past tblLastIDs.lngSINumber).</summary>
+        public LastIDEntity GetNextServiceableItemNumber()
+        {
+            return new LastIDEntity { SINumber = (Scalar<long>("SELECT ISNULL(MAX(lngSINumber), 0) FROM tblLastIDs") + 1).ToString() };
+        }
+    }
+
+    public partial class CommonService
+    {
+        public OwnerEntity GetOwnerAccountInfo(string ownerName) => Single<OwnerEntity>("SELECT * FROM tblWSOwners WHERE OwnerName = @SQOwnerName", new { SQOwnerName = ownerName });
+
+        /// <summary>Makes the customer an owner of serviceable items too, with the customer's name and address, unless it is one already.</summary>
+        public void CreateOwnerFromCustomer(string customerName)
+        {
+            Execute("INSERT INTO tblWSOwners (OwnerName, OwnerDesc, Street1, Street2, City, Province, Postal, Country, Phone, Fax, Email, Inactive, DateUpdated) " +
+                "SELECT strCustName, strCustDesc, strStreet1, strStreet2, strCity, strProvince, strPostal, strCountry, strPhone1, strFax, strEmail, 0, GETDATE() FROM tblCustomers " +
+                "WHERE strCustName = @SQCustName AND NOT EXISTS (SELECT 1 FROM tblWSOwners WHERE OwnerName = @SQCustName)", new { SQCustName = customerName });
+        }
+    }
+}
+
+namespace Palladium.BusinessService.Workshop.Interface
+{
+    /// <summary>The job templates' work as the job template repository asks for it.</summary>
+    public interface IJobTemplateService
+    {
+        string GetLastJobTemplateID();
+        JobTemplateEntity GetJobTemplateFromID(long jobTemplateID);
+        string SaveJobTemplate(JobTemplateEntity selectedJobTemplateEntity, ObservableCollection<JobTemplateDTEntity> jobTemplateDTEntity);
+        string RemoveJobTemplate(string jobTemplateCode);
+        InvEntity GetInventoryDetails(string partNumber);
+        IEnumerable<JobTemplateDTEntity> GetJobTemplateDTFromID(long jobTemplateID);
+        IEnumerable<string> GetJobTemplateIDList();
+        long GetJobTemplateIdFromCode(string jobTemplateCode);
+        bool CheckJobTemplateExists(long jobTemplateID);
+    }
+}
+
+namespace Palladium.BusinessService.Workshop
+{
+    /// <summary>The kinds of serviceable item (tblWSServiceableItemTypes) with the optional fields each asks for.</summary>
+    public class ServiceableItemTypesService : ServiceBase
+    {
+        public IEnumerable<ServiceableItemTypesEntity> GetServiceableItemTypes() => Query<ServiceableItemTypesEntity>("SELECT * FROM tblWSServiceableItemTypes ORDER BY ServiceableItemTypeCode");
+
+        public IEnumerable<FieldTypeMasterEntity> GetFieldTypeList() => Query<FieldTypeMasterEntity>("SELECT ID, FieldType FROM tblFieldTypeMaster ORDER BY ID");
+
+        public ServiceableItemTypesEntity GetServiceableItemTypesFromCode(string serviceableItemCode) => Single<ServiceableItemTypesEntity>("SELECT * FROM tblWSServiceableItemTypes WHERE ServiceableItemTypeCode = @SQCode", new { SQCode = serviceableItemCode });
+
+        /// <summary>Removes the type and its optional fields; the number of types removed.</summary>
+        public int DeleteServiceableItemType(string serviceableItemTypeCode)
+        {
+            using (var db = Open(true))
+            {
+                db.Execute("DELETE FROM tblWSServiceableItemTypeOptFields WHERE ServiceableItemTypeId IN (SELECT ServiceableItemTypeId FROM tblWSServiceableItemTypes WHERE ServiceableItemTypeCode = @SQCode)", new { SQCode = serviceableItemTypeCode });
+                int rows = db.Execute("DELETE FROM tblWSServiceableItemTypes WHERE ServiceableItemTypeCode = @SQCode", new { SQCode = serviceableItemTypeCode });
+                db.Commit();
+                return rows;
+            }
+        }
+
+        /// <summary>
+        /// Adds the type, or edits the one of the id; its optional fields become the given ones
+        /// (a field keeps its id, and the values items hold for it, while it stays on the list).
+        /// </summary>
+        public string SaveServiceableItemType(long serviceableItemTypeID, string serviceableItemTypeCode, string serviceableItemTypeDescription, bool isInactiveChecked, string currentUser, bool isEditForm, List<ServiceableItemTypeOptFieldsEntity> optFieldsList, decimal frequencyService)
+        {
+            var type = new { SQId = serviceableItemTypeID, SQCode = serviceableItemTypeCode, SQDesc = serviceableItemTypeDescription, SQInactive = isInactiveChecked, SQUser = currentUser, SQFrequency = frequencyService, SQNow = DateTime.Now };
+            using (var db = Open(true))
+            {
+                long id = serviceableItemTypeID;
+                if (isEditForm)
+                    db.Execute("UPDATE tblWSServiceableItemTypes SET ServiceableItemTypeCode = @SQCode, ServiceableItemTypeDescription = @SQDesc, IsInactive = @SQInactive, FrequencyOfService = @SQFrequency, UpdatedBy = @SQUser, UpdatedDate = @SQNow WHERE ServiceableItemTypeId = @SQId", type);
+                else
+                {
+                    db.Execute("INSERT INTO tblWSServiceableItemTypes (ServiceableItemTypeCode, ServiceableItemTypeDescription, IsInactive, FrequencyOfService, CreatedBy, CreatedDate) VALUES (@SQCode, @SQDesc, @SQInactive, @SQFrequency, @SQUser, @SQNow)", type);
+                    id = db.Scalar<long>("SELECT ServiceableItemTypeId FROM tblWSServiceableItemTypes WHERE ServiceableItemTypeCode = @SQCode", type);
+                }
+                var fields = optFieldsList ?? new List<ServiceableItemTypeOptFieldsEntity>();
+                var kept = fields.Where(f => f.FieldId > 0).Select(f => f.FieldId).ToList();
+                foreach (long fieldId in db.Values<long>("SELECT FieldId FROM tblWSServiceableItemTypeOptFields WHERE ServiceableItemTypeId = @SQId", new { SQId = id }).Where(f => !kept.Contains((int)f)))
+                {
+                    db.Execute("DELETE FROM tblWSServiceableItemOptFieldValues WHERE FieldId = @SQFieldId", new { SQFieldId = fieldId });
+                    db.Execute("DELETE FROM tblWSServiceableItemTypeOptFields WHERE FieldId = @SQFieldId", new { SQFieldId = fieldId });
+                }
+                int order = 0;
+                foreach (var field in fields)
+                {
+                    var values = new { SQId = id, SQFieldId = field.FieldId, SQDesc = field.Description, SQType = field.FieldType, SQList = field.ItemList, SQMandatory = field.IsMandatory, SQOrder = ++order, SQNow = DateTime.Now };
+                    if (field.FieldId > 0)
+                        db.Execute("UPDATE tblWSServiceableItemTypeOptFields SET Description = @SQDesc, FieldType = @SQType, ItemList = @SQList, IsMandatory = @SQMandatory, DisplayOrder = @SQOrder, UpdatedDate = @SQNow WHERE FieldId = @SQFieldId", values);
+                    else
+                        db.Execute("INSERT INTO tblWSServiceableItemTypeOptFields (ServiceableItemTypeId, Description, FieldType, ItemList, IsMandatory, DisplayOrder, CreatedDate) VALUES (@SQId, @SQDesc, @SQType, @SQList, @SQMandatory, @SQOrder, @SQNow)", values);
+                }
+                db.Commit();
+            }
+            return Success;
+        }
+
+        /// <summary>How many serviceable items are of the type.</summary>
+        public int GetCountOfServiceableItemTypeInUsed(long serviceableItemTypeId) => Scalar<int>("SELECT COUNT(*) FROM tblWSServiceableItems WHERE ServiceableItemTypeId = @SQId", new { SQId = serviceableItemTypeId });
+    }
+
+    public class ServiceableItemTypePickerService : ServiceBase
+    {
+        /// <summary>The active types, by code.</summary>
+        public IEnumerable<ServiceableItemTypesEntity> GetServiceableItemTypeList() => Query<ServiceableItemTypesEntity>("SELECT * FROM tblWSServiceableItemTypes WHERE ISNULL(IsInactive, 0) = 0 ORDER BY ServiceableItemTypeCode");
+    }
+
+    /// <summary>The owners of serviceable items (tblWSOwners).</summary>
+    public class OwnersService : ServiceBase
+    {
+        private const string Search = "(@SQSearch IS NULL OR @SQSearch = '' OR OwnerName LIKE '%' + @SQSearch + '%' OR OwnerDesc LIKE '%' + @SQSearch + '%')";
+
+        public IEnumerable<OwnerEntity> GetAllOwners() => Query<OwnerEntity>("SELECT * FROM tblWSOwners ORDER BY OwnerName");
+
+        /// <summary>One page (numbered from 1) of the owners whose name or description holds the search text.</summary>
+        public IEnumerable<OwnerEntity> GetOwnersList(int PageSize, int PageIndex, string SearchText)
+        {
+            return Query<OwnerEntity>("SELECT * FROM tblWSOwners WHERE " + Search + " ORDER BY OwnerName OFFSET @SQSkip ROWS FETCH NEXT @SQTake ROWS ONLY",
+                new { SQSearch = SearchText, SQSkip = Math.Max(PageIndex - 1, 0) * PageSize, SQTake = PageSize });
+        }
+
+        public int GetOwnersListCount(string SearchText) => Scalar<int>("SELECT COUNT(*) FROM tblWSOwners WHERE " + Search, new { SQSearch = SearchText });
+
+        public void DeleteOwner(string ownername) => Execute("DELETE FROM tblWSOwners WHERE OwnerName = @SQOwnerName", new { SQOwnerName = ownername });
+
+        public IEnumerable<CountryEntity> GetCountryList() => Query<CountryEntity>("SELECT * FROM tblCountries ORDER BY strDisplayName");
+
+        public string GetCountryCode(string CountryDisplayName) => Scalar<string>("SELECT strCountryCode FROM tblCountries WHERE strDisplayName = @SQName", new { SQName = CountryDisplayName });
+
+        /// <summary>Adds the owner, or writes it over the one named oldOwnername (which may be renamed).</summary>
+        public void AddUpdateOwners(OwnerEntity owner, bool isEdit, string oldOwnername)
+        {
+            owner.DateUpdated = DateTime.Now;
+            using (var db = Open(true))
+            {
+                if (isEdit && !string.IsNullOrEmpty(oldOwnername) && oldOwnername != owner.OwnerName)
+                    db.Execute("UPDATE tblWSOwners SET OwnerName = @SQNew WHERE OwnerName = @SQOld", new { SQNew = owner.OwnerName, SQOld = oldOwnername });
+                db.Upsert("tblWSOwners", "OwnerName", owner);
+                db.Commit();
+            }
+        }
+    }
+
+    /// <summary>Job templates (tblWSJobTemplate) and their lines (tblWSJobTemplateDT).</summary>
+    public class JobTemplateService : ServiceBase, IJobTemplateService
+    {
+        private const string LineColumns = "JobTemplateID, [LineNo], PartNumber, PartDesc, ItemType, Qty, Unit, Location, Price, Amount, LineDiscPerc, LineDiscAmt, LineDiscAmtF, Currency, IsForeign, CreatedBy, UpdatedBy, BuyoutCost";
+
+        /// <summary>The highest template id given so far ("0" when there is none).</summary>
+        public string GetLastJobTemplateID() => Scalar<long>("SELECT ISNULL(MAX(JobTemplateID), 0) FROM tblWSJobTemplate").ToString();
+
+        public JobTemplateEntity GetJobTemplateFromID(long jobTemplateID) => Single<JobTemplateEntity>("SELECT * FROM tblWSJobTemplate WHERE JobTemplateID = @SQId", new { SQId = jobTemplateID });
+
+        /// <summary>Adds the template (or writes over the one of its code) and replaces its lines with the given ones.</summary>
+        public string SaveJobTemplate(JobTemplateEntity selectedJobTemplateEntity, ObservableCollection<JobTemplateDTEntity> jobTemplateDTEntity)
+        {
+            using (var db = Open(true))
+            {
+                long id = selectedJobTemplateEntity.JobTemplateID > 0 && db.Scalar<int>("SELECT COUNT(*) FROM tblWSJobTemplate WHERE JobTemplateID = @SQId", new { SQId = selectedJobTemplateEntity.JobTemplateID }) > 0
+                    ? selectedJobTemplateEntity.JobTemplateID : db.Scalar<long>("SELECT ISNULL(MAX(JobTemplateID), 0) FROM tblWSJobTemplate WHERE JobTemplateCode = @SQCode", new { SQCode = selectedJobTemplateEntity.JobTemplateCode });
+                if (id > 0)
+                {
+                    selectedJobTemplateEntity.JobTemplateID = id;
+                    db.Upsert("tblWSJobTemplate", "JobTemplateID", selectedJobTemplateEntity);
+                }
+                else
+                {
+                    db.Insert("tblWSJobTemplate", selectedJobTemplateEntity, "JobTemplateID=");
+                    id = db.Scalar<long>("SELECT MAX(JobTemplateID) FROM tblWSJobTemplate WHERE JobTemplateCode = @SQCode", new { SQCode = selectedJobTemplateEntity.JobTemplateCode });
+                }
+                db.Execute("DELETE FROM tblWSJobTemplateDT WHERE JobTemplateID = @SQId", new { SQId = id });
+                foreach (var line in jobTemplateDTEntity ?? new ObservableCollection<JobTemplateDTEntity>())
+                {
+                    var fields = Fields(line, LineColumns.Replace("[LineNo]", "LineNo").Replace("JobTemplateID, ", ""));
+                    fields["JobTemplateID"] = id;
+                    db.Execute("INSERT INTO tblWSJobTemplateDT (" + LineColumns + ") VALUES (@" + LineColumns.Replace("[LineNo]", "LineNo").Replace(", ", ", @") + ")", fields);
+                }
+                db.Commit();
+            }
+            return Success;
+        }
+
+        /// <summary>Removes the template of the code with its lines.</summary>
+        public string RemoveJobTemplate(string jobTemplateCode)
+        {
+            using (var db = Open(true))
+            {
+                db.Execute("DELETE FROM tblWSJobTemplateDT WHERE JobTemplateID IN (SELECT JobTemplateID FROM tblWSJobTemplate WHERE JobTemplateCode = @SQCode)", new { SQCode = jobTemplateCode });
+                db.Execute("DELETE FROM tblWSJobTemplate WHERE JobTemplateCode = @SQCode", new { SQCode = jobTemplateCode });
+                db.Commit();
+            }
+            return Success;
+        }
+
+        public InvEntity GetInventoryDetails(string partNumber) => Single<InvEntity>("SELECT * FROM tblInv WHERE strPartNumber = @SQPart", new { SQPart = partNumber });
+
+        public IEnumerable<JobTemplateDTEntity> GetJobTemplateDTFromID(long jobTemplateID) => Query<JobTemplateDTEntity>("SELECT * FROM tblWSJobTemplateDT WHERE JobTemplateID = @SQId ORDER BY [LineNo]", new { SQId = jobTemplateID });
+
+        /// <summary>The templates' codes.</summary>
+        public IEnumerable<string> GetJobTemplateIDList() => Values<string>("SELECT JobTemplateCode FROM tblWSJobTemplate ORDER BY JobTemplateCode");
+
+        public long GetJobTemplateIdFromCode(string jobTemplateCode) => Scalar<long>("SELECT ISNULL(MAX(JobTemplateID), 0) FROM tblWSJobTemplate WHERE JobTemplateCode = @SQCode", new { SQCode = jobTemplateCode });
+
+        /// <summary>Whether a workshop document uses the template (it may then not be removed).</summary>
+        public bool CheckJobTemplateExists(long jobTemplateID) => Scalar<int>("SELECT COUNT(*) FROM tblWSProcessDoc WHERE JobTemplateID = @SQId", new { SQId = jobTemplateID }) > 0;
+    }
+}
+
+namespace Palladium.BusinessService.Workshop
+{
+    /// <summary>
+    /// Serviceable items (tblWSServiceableItems), the values of their type's optional fields and
+    /// their pictures; a new item takes the next number of tblLastIDs.lngSINumber.
+    /// </summary>
+    public class ServiceableItemsService : ServiceBase
+    {
+        private const string ItemColumns = "ServiceableItemCode, ServiceableItemName, ServiceableItemDescription, ServiceableItemTypeId, CustomerCode, OwnerCode, IsInternalAsset, AssetNumber, AssetServiceCostAccount, IsInactive, LastServiceDate, NextServiceDate, ShipTo, AddInfo, CreatedBy, CreatedDate";
+
+        /// <summary>The workshop documents raised for the item, newest first.</summary>
+        public IEnumerable<ServiceableItemHistoryEntity> GetServiceableItemHistory(string serviceableItemCode)
+        {
+            return Query<ServiceableItemHistoryEntity>("SELECT ProcessDocID AS JobNumber FROM tblWSProcessDoc WHERE ServiceableItemCode = @SQCode ORDER BY DocumentDate DESC, ProcessDocID DESC", new { SQCode = serviceableItemCode });
+        }
+
+        /// <summary>
+        /// Adds the item (taking its number) or writes over the one of its code, stores its
+        /// optional field values and moves the files attached under tempGuid onto its code; the
+        /// item's code.
+        /// </summary>
+        public string SaveServiceableItem(ServiceableItemsEntity serviceableItemsEntity, ObservableCollection<ServiceableItemTypeOptFieldsEntity> serviceableItemOptFieldDetailsEntity, string currentUser, string tempGuid)
+        {
+            string code = serviceableItemsEntity.ServiceableItemCode;
+            using (var db = Open(true))
+            {
+                var fields = Fields(serviceableItemsEntity, ItemColumns);
+                if (db.Scalar<int>("SELECT COUNT(*) FROM tblWSServiceableItems WHERE ServiceableItemCode = @SQCode", new { SQCode = code }) > 0)
+                    db.Execute("UPDATE tblWSServiceableItems SET " + string.Join(", ", fields.Keys.Where(k => k != "ServiceableItemCode" && k != "CreatedBy" && k != "CreatedDate").Select(k => k + " = @" + k)) + " WHERE ServiceableItemCode = @ServiceableItemCode", fields);
+                else
+                {
+                    fields["CreatedBy"] = currentUser;
+                    fields["CreatedDate"] = fields["CreatedDate"] ?? DateTime.Now;
+                    db.Execute("INSERT INTO tblWSServiceableItems (" + ItemColumns + ") VALUES (@" + ItemColumns.Replace(", ", ", @") + ")", fields);
+                    if (db.Execute("UPDATE tblLastIDs SET lngSINumber = ISNULL(lngSINumber, 0) + 1") == 0)
+                        db.Execute("INSERT INTO tblLastIDs (lngSINumber) VALUES (1)");
+                }
+                db.Execute("DELETE FROM tblWSServiceableItemOptFieldValues WHERE ServiceableItemCode = @SQCode", new { SQCode = code });
+                foreach (var field in serviceableItemOptFieldDetailsEntity ?? new ObservableCollection<ServiceableItemTypeOptFieldsEntity>())
+                    db.Execute("INSERT INTO tblWSServiceableItemOptFieldValues (ServiceableItemCode, FieldId, Value) VALUES (@SQCode, @SQFieldId, @SQValue)", new { SQCode = code, SQFieldId = field.FieldId, SQValue = field.Value });
+                if (!string.IsNullOrEmpty(tempGuid))
+                    db.Execute("UPDATE tblDocuments SET strDocumentNumber = @SQCode WHERE strDocumentNumber = @SQTempGuid", new { SQCode = code, SQTempGuid = tempGuid });
+                db.Commit();
+            }
+            return code;
+        }
+
+        /// <summary>The code before (or after) the given one; empty at either end.</summary>
+        public string NavigateServiceItemByNumber(WSTransactionType transactionType, string documentId, bool isPrevious)
+        {
+            return Scalar<string>(isPrevious ? "SELECT MAX(ServiceableItemCode) FROM tblWSServiceableItems WHERE ServiceableItemCode < @SQCode" : "SELECT MIN(ServiceableItemCode) FROM tblWSServiceableItems WHERE ServiceableItemCode > @SQCode",
+                new { SQCode = documentId ?? "" }) ?? string.Empty;
+        }
+
+        /// <summary>The optional fields of the item's type, with the values the item holds for them.</summary>
+        public IEnumerable<ServiceableItemTypeOptFieldsEntity> GetOptFieldsAndValueFromItemCode(string serviceableItemCode)
+        {
+            return Query<ServiceableItemTypeOptFieldsEntity>("SELECT F.*, V.Value FROM tblWSServiceableItems I INNER JOIN tblWSServiceableItemTypeOptFields F ON F.ServiceableItemTypeId = I.ServiceableItemTypeId " +
+                "LEFT JOIN tblWSServiceableItemOptFieldValues V ON V.ServiceableItemCode = I.ServiceableItemCode AND V.FieldId = F.FieldId WHERE I.ServiceableItemCode = @SQCode ORDER BY F.DisplayOrder, F.FieldId", new { SQCode = serviceableItemCode });
+        }
+
+        public ServiceableItemsEntity GetServiceableItemsFromCode(string serviceableItemCode)
+        {
+            return Single<ServiceableItemsEntity>("SELECT I.*, T.ServiceableItemTypeCode FROM tblWSServiceableItems I LEFT JOIN tblWSServiceableItemTypes T ON T.ServiceableItemTypeId = I.ServiceableItemTypeId WHERE I.ServiceableItemCode = @SQCode", new { SQCode = serviceableItemCode });
+        }
+
+        /// <summary>Removes the item with its field values and pictures.</summary>
+        public string DeleteServiceableItem(string serviceableItemCode)
+        {
+            using (var db = Open(true))
+            {
+                db.Execute("DELETE FROM tblWSServiceableItemOptFieldValues WHERE ServiceableItemCode = @SQCode", new { SQCode = serviceableItemCode });
+                db.Execute("DELETE FROM tblWSServiceableItemImg WHERE ServiceableItemCode = @SQCode", new { SQCode = serviceableItemCode });
+                db.Execute("DELETE FROM tblWSServiceableItems WHERE ServiceableItemCode = @SQCode", new { SQCode = serviceableItemCode });
+                db.Commit();
+            }
+            return Success;
+        }
+
+        /// <summary>Whether a workshop document was raised for the item (it may then not be removed).</summary>
+        public bool CheckServiceableItemIsInUsed(string serviceableItemCode) => Scalar<int>("SELECT COUNT(*) FROM tblWSProcessDoc WHERE ServiceableItemCode = @SQCode", new { SQCode = serviceableItemCode }) > 0;
+
+        public long GetMaxJobTemplateID() => Scalar<long>("SELECT ISNULL(MAX(JobTemplateID), 0) FROM tblWSJobTemplate");
+
+        public IEnumerable<ServiceableItemImgEntity> GetServiceableItemImgListFromCode(string serviceableItemCode)
+        {
+            return Query<ServiceableItemImgEntity>("SELECT ImageID, ImageData, IsDefaultImage FROM tblWSServiceableItemImg WHERE ServiceableItemCode = @SQCode ORDER BY IsDefaultImage DESC, ImageID", new { SQCode = serviceableItemCode });
+        }
+    }
+}

@@ -1,0 +1,137 @@
+// 012's workshop master-data repositories (serviceable item types, owners, job templates,
+// serviceable items) on their local path, on a CreateDB company database on the SQL Server
+// stand-in.
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.Data.SqlClient;
+using System.Linq;
+using System.Threading.Tasks;
+using Palladium.DataAccess.Repository.Workshop;
+using Palladium.Entities;
+using Palladium.Entities.Workshop;
+using Xunit;
+
+namespace Palladium.Tests.Repository.Workshop
+{
+    [Collection("SqlServer")]
+    public class WorkshopRepositoryTests
+    {
+        readonly string _cnnString;
+
+        public WorkshopRepositoryTests(SqlServerFixture server)
+        {
+            _cnnString = RepositoryDatabase.Open(server);
+        }
+
+        void Run(string sql)
+        {
+            using (var cn = new SqlConnection(_cnnString))
+            using (var cmd = new SqlCommand(sql, cn))
+            {
+                cn.Open();
+                cmd.ExecuteNonQuery();
+            }
+        }
+
+        [Fact]
+        public async Task ItemTypeKeepsTheFieldsLeftOnItsListWhenEdited()
+        {
+            var db = new ServiceableItemTypesDB();
+            await db.SaveServiceableItemType(0, "PUMP", "Pumps", false, "Ann", false, new List<ServiceableItemTypeOptFieldsEntity>
+            {
+                new ServiceableItemTypeOptFieldsEntity { Description = "Serial", FieldType = 1 },
+                new ServiceableItemTypeOptFieldsEntity { Description = "Size", FieldType = 3, ItemList = "S,M,L" },
+            }, 12);
+            var type = await db.GetServiceableItemTypesFromCode("PUMP");
+            var fields = (await db.GetServiceableItemTypeOptFieldsFromCode(type.ServiceableItemTypeId)).ToList();
+
+            await db.SaveServiceableItemType(type.ServiceableItemTypeId, "PUMP", "Water pumps", false, "Bob", true, new List<ServiceableItemTypeOptFieldsEntity>
+            {
+                new ServiceableItemTypeOptFieldsEntity { FieldId = fields[1].FieldId, Description = "Size", FieldType = 3, ItemList = "S,L" },
+            }, 6);
+
+            var edited = (await db.GetServiceableItemTypeOptFieldsFromCode(type.ServiceableItemTypeId)).Single();
+            Assert.Equal((fields[1].FieldId, "S,L"), (edited.FieldId, edited.ItemList));
+            Assert.Equal(("Water pumps", 6m), ((await db.GetServiceableItemTypesFromCode("PUMP")).ServiceableItemTypeDescription, (await db.GetServiceableItemTypesFromCode("PUMP")).FrequencyOfService));
+            Assert.Contains(await db.GetFieldTypeList(), f => f.ID == 3);
+            Assert.Equal(0, await db.GetCountOfServiceableItemTypeInUsed(type.ServiceableItemTypeId));
+            Assert.Equal("1", await db.DeleteServiceableItemType("PUMP"));
+            Assert.Empty(await new ServiceableItemTypePickerDB().GetServiceableItemTypeList());
+        }
+
+        [Fact]
+        public void OwnersAreRenamedSearchedByPageAndDeleted()
+        {
+            var db = new OwnersDB();
+            db.AddUpdateOwners(new OwnerEntity { OwnerName = "ACME", OwnerDesc = "Acme Mining", City = "Town" }, false, null);
+            db.AddUpdateOwners(new OwnerEntity { OwnerName = "BOLT", OwnerDesc = "Bolt Farms" }, false, null);
+            db.AddUpdateOwners(new OwnerEntity { OwnerName = "ACME2", OwnerDesc = "Acme Mining", City = "City" }, true, "ACME");
+
+            Assert.Equal(new[] { "ACME2", "BOLT" }, db.GetAllOwners().Select(o => o.OwnerName));
+            Assert.Equal(new[] { "BOLT" }, db.GetOwnersList(1, 2, "").Select(o => o.OwnerName));
+            Assert.Equal(1, db.GetOwnersListCount("farm"));
+            db.DeleteOwner("BOLT");
+            Assert.Equal("City", db.GetAllOwners().Single().City);
+        }
+
+        [Fact]
+        public async Task JobTemplateIsSavedWithItsLinesAndKeptWhileADocumentUsesIt()
+        {
+            var db = new JobTemplateDB();
+            await db.SaveJobTemplate(new JobTemplateEntity { JobTemplateCode = "SVC1", JobTemplateDescription = "Service", CreatedDate = DateTime.Today },
+                new ObservableCollection<JobTemplateDTEntity> { new JobTemplateDTEntity { LineNo = 1, PartNumber = "OIL", Qty = 2, Unit = "L", Price = 5 }, new JobTemplateDTEntity { LineNo = 2, PartNumber = "FILTER", Qty = 1, Unit = "EA" } });
+            long id = await db.GetJobTemplateIdFromCode("SVC1");
+            await db.SaveJobTemplate(new JobTemplateEntity { JobTemplateID = id, JobTemplateCode = "SVC1", JobTemplateDescription = "Full service" },
+                new ObservableCollection<JobTemplateDTEntity> { new JobTemplateDTEntity { LineNo = 1, PartNumber = "OIL", Qty = 3, Unit = "L" } });
+
+            Assert.Equal(id.ToString(), await db.GetLastJobTemplateID());
+            Assert.Equal("Full service", (await db.GetJobTemplateFromID(id)).JobTemplateDescription);
+            Assert.Equal(new[] { ("OIL", 3m) }, (await db.GetJobTemplateDTFromID(id)).Select(l => (l.PartNumber, l.Qty)));
+            Assert.False(await db.CheckJobTemplateExists(id));
+            Run("INSERT INTO tblWSProcessDoc (ProcessDocID, JobTemplateID) VALUES ('JB1', " + id + ")");
+            Assert.True(await db.CheckJobTemplateExists(id));
+
+            await db.RemoveJobTemplate("SVC1");
+            Assert.Empty(await db.GetJobTemplateIDList());
+        }
+
+        [Fact]
+        public async Task ServiceableItemTakesTheNextNumberWithItsFieldValuesAndFiles()
+        {
+            await new ServiceableItemTypesDB().SaveServiceableItemType(0, "PUMP", "Pumps", false, "Ann", false, new List<ServiceableItemTypeOptFieldsEntity> { new ServiceableItemTypeOptFieldsEntity { Description = "Serial", FieldType = 1 } }, 0);
+            var type = await new ServiceableItemTypesDB().GetServiceableItemTypesFromCode("PUMP");
+            var field = (await new ServiceableItemTypesDB().GetServiceableItemTypeOptFieldsFromCode(type.ServiceableItemTypeId)).Single();
+            Run("INSERT INTO tblDocuments (strDocumentNumber, strFileName) VALUES ('guid-1', 'manual.pdf')");
+            var db = new ServiceableItemsDB();
+
+            Assert.Equal("1", (await db.GetNextServiceableItemNumber()).SINumber);
+            field.Value = "SN-77";
+            await db.SaveServiceableItem(new ServiceableItemsEntity { ServiceableItemCode = "SI000001", ServiceableItemName = "Main pump", ServiceableItemTypeId = type.ServiceableItemTypeId, OwnerCode = "ACME" },
+                new ObservableCollection<ServiceableItemTypeOptFieldsEntity> { field }, "Ann", "guid-1");
+            await db.SaveServiceableItem(new ServiceableItemsEntity { ServiceableItemCode = "SI000002", ServiceableItemName = "Spare", ServiceableItemTypeId = type.ServiceableItemTypeId }, null, "Ann", null);
+
+            Assert.Equal("3", (await db.GetNextServiceableItemNumber()).SINumber);
+            var item = await db.GetServiceableItemsFromCode("SI000001");
+            Assert.Equal(("Main pump", "PUMP", "Ann"), (item.ServiceableItemName, item.ServiceableItemTypeCode, item.CreatedBy));
+            Assert.Equal("SN-77", (await db.GetOptFieldsAndValueFromItemCode("SI000001")).Single().Value);
+            Assert.Equal("SI000001", Read("SELECT strDocumentNumber FROM tblDocuments"));
+            Assert.Equal("SI000002", await db.NavigateServiceItemByNumber(Palladium.Common.Enums.WSTransactionType.Invoice, "SI000001", false));
+            Assert.Equal("", await db.NavigateServiceItemByNumber(Palladium.Common.Enums.WSTransactionType.Invoice, "SI000001", true));
+            Assert.Equal(2, await new ServiceableItemTypesDB().GetCountOfServiceableItemTypeInUsed(type.ServiceableItemTypeId));
+
+            await db.DeleteServiceableItem("SI000002");
+            Assert.Null(await db.GetServiceableItemsFromCode("SI000002"));
+        }
+
+        object Read(string sql)
+        {
+            using (var cn = new SqlConnection(_cnnString))
+            using (var cmd = new SqlCommand(sql, cn))
+            {
+                cn.Open();
+                return cmd.ExecuteScalar();
+            }
+        }
+    }
+}
