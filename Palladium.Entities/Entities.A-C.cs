@@ -35,8 +35,8 @@ namespace Palladium.Entities
         public string FullForm { get => _fullForm; set => Set(ref _fullForm, value); }
         private bool _inactive;
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
-        private long _iD;
-        public long ID { get => _iD; set => Set(ref _iD, value); }
+        private int _iD;
+        public int ID { get => _iD; set => Set(ref _iD, value); }
         private DateTime _dateAdded;
         public DateTime DateAdded { get => _dateAdded; set => Set(ref _dateAdded, value); }
     }
@@ -1153,6 +1153,16 @@ namespace Palladium.Entities
         public int ResourceId { get => _resourceId; set => Set(ref _resourceId, value); }
         private string _assignTo;
         public string AssignTo { get => _assignTo; set => Set(ref _assignTo, value); }
+        private long _activityActionID;
+        public long ActivityActionID { get => _activityActionID; set => Set(ref _activityActionID, value); }
+        private string _subject;
+        public string Subject { get => _subject; set => Set(ref _subject, value); }
+        private string _description;
+        public string Description { get => _description; set => Set(ref _description, value); }
+        private DateTime _startTime;
+        public DateTime StartTime { get => _startTime; set => Set(ref _startTime, value); }
+        private DateTime _endTime;
+        public DateTime EndTime { get => _endTime; set => Set(ref _endTime, value); }
     }
 
     public partial class CRMCustomerNoteEntitiy : BaseEntity
@@ -1899,6 +1909,12 @@ namespace Palladium.Entities
     {
         private bool _isRead;
         public bool IsRead { get => _isRead; set => Set(ref _isRead, value); }
+        private long _bulletinId;
+        public long BulletinId { get => _bulletinId; set => Set(ref _bulletinId, value); }
+        private string _userName;
+        public string UserName { get => _userName; set => Set(ref _userName, value); }
+        private DateTime _readDate;
+        public DateTime ReadDate { get => _readDate; set => Set(ref _readDate, value); }
     }
 
     public partial class CompanyBulletinsUserEntity : BaseEntity
@@ -2447,8 +2463,8 @@ namespace Palladium.Entities
         public string Name { get => _name; set => Set(ref _name, value); }
         private string _desc;
         public string Desc { get => _desc; set => Set(ref _desc, value); }
-        private int _module;
-        public int Module { get => _module; set => Set(ref _module, value); }
+        private byte _module;
+        public byte Module { get => _module; set => Set(ref _module, value); }
         private string _path;
         public string Path { get => _path; set => Set(ref _path, value); }
         private string _oldName;
@@ -3255,6 +3271,16 @@ namespace Palladium.Entities
         public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _cellNumber;
         public string CellNumber { get => _cellNumber; set => Set(ref _cellNumber, value); }
+        private string _customerName;
+        public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
+        private string _customerDesc;
+        public string CustomerDesc { get => _customerDesc; set => Set(ref _customerDesc, value); }
+        private string _city;
+        public string City { get => _city; set => Set(ref _city, value); }
+        private string _currency;
+        public string Currency { get => _currency; set => Set(ref _currency, value); }
+        private decimal _yTDPurchases;
+        public decimal YTDPurchases { get => _yTDPurchases; set => Set(ref _yTDPurchases, value); }
     }
 
     public partial class CustomerMasterEntity : BaseEntity

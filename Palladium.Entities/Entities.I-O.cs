@@ -2203,14 +2203,14 @@ namespace Palladium.Entities
 
     public partial class InvoiceDocParcelsEntity : BaseEntity
     {
-        private int _length;
-        public int Length { get => _length; set => Set(ref _length, value); }
+        private decimal _length;
+        public decimal Length { get => _length; set => Set(ref _length, value); }
         private decimal _mass;
         public decimal Mass { get => _mass; set => Set(ref _mass, value); }
-        private int _height;
-        public int Height { get => _height; set => Set(ref _height, value); }
-        private int _width;
-        public int Width { get => _width; set => Set(ref _width, value); }
+        private decimal _height;
+        public decimal Height { get => _height; set => Set(ref _height, value); }
+        private decimal _width;
+        public decimal Width { get => _width; set => Set(ref _width, value); }
         private string _invDocID;
         public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _parcelType;

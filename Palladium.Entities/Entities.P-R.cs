@@ -1023,8 +1023,8 @@ namespace Palladium.Entities
         public decimal WHTax { get => _wHTax; set => Set(ref _wHTax, value); }
         private decimal _receiptsAmt;
         public decimal ReceiptsAmt { get => _receiptsAmt; set => Set(ref _receiptsAmt, value); }
-        private int _lngID;
-        public int LngID { get => _lngID; set => Set(ref _lngID, value); }
+        private long _lngID;
+        public long LngID { get => _lngID; set => Set(ref _lngID, value); }
         private decimal _origAmountIncl;
         public decimal OrigAmountIncl { get => _origAmountIncl; set => Set(ref _origAmountIncl, value); }
         private string _orderNumber;

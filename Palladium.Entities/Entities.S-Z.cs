@@ -631,8 +631,8 @@ namespace Palladium.Entities
         public long NextSONumber { get => _nextSONumber; set => Set(ref _nextSONumber, value); }
         private long _nextCNNumber;
         public long NextCNNumber { get => _nextCNNumber; set => Set(ref _nextCNNumber, value); }
-        private string _exceptionData;
-        public string ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
+        private Exception _exceptionData;
+        public Exception ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
         private decimal _discountAmount;
         public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private decimal _subTotal;
@@ -759,8 +759,8 @@ namespace Palladium.Entities
         public bool IsBookMarkChkVisible { get => _isBookMarkChkVisible; set => Set(ref _isBookMarkChkVisible, value); }
         private string _pL_POSDrawerSessionID;
         public string PL_POSDrawerSessionID { get => _pL_POSDrawerSessionID; set => Set(ref _pL_POSDrawerSessionID, value); }
-        private AutoCompleteEntity _autoCompleteEntity;
-        public AutoCompleteEntity AutoCompleteEntity { get => _autoCompleteEntity; set => Set(ref _autoCompleteEntity, value); }
+        private List<AutoCompleteEntity> _autoCompleteEntity;
+        public List<AutoCompleteEntity> AutoCompleteEntity { get => _autoCompleteEntity; set => Set(ref _autoCompleteEntity, value); }
         private string _additionalInfo;
         public string AdditionalInfo { get => _additionalInfo; set => Set(ref _additionalInfo, value); }
         private string _selectedStatusType;
@@ -1586,8 +1586,8 @@ namespace Palladium.Entities
         public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private string _oldSerialNumber;
         public string OldSerialNumber { get => _oldSerialNumber; set => Set(ref _oldSerialNumber, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private long _binId;
+        public long BinId { get => _binId; set => Set(ref _binId, value); }
         private int _lineNumber;
         public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private decimal _oldQuantity;
@@ -1630,8 +1630,8 @@ namespace Palladium.Entities
         public Guid DimensionGuId { get => _dimensionGuId; set => Set(ref _dimensionGuId, value); }
         private string _autLoadSN;
         public string AutLoadSN { get => _autLoadSN; set => Set(ref _autLoadSN, value); }
-        private long _serailNumberBinId;
-        public long SerailNumberBinId { get => _serailNumberBinId; set => Set(ref _serailNumberBinId, value); }
+        private long? _serailNumberBinId;
+        public long? SerailNumberBinId { get => _serailNumberBinId; set => Set(ref _serailNumberBinId, value); }
         private decimal _availQty;
         public decimal AvailQty { get => _availQty; set => Set(ref _availQty, value); }
         private decimal _neededQty;

@@ -4,6 +4,7 @@ using System.Linq;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities;
 using Palladium.Entities.PointOfSale;
+using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
 
 namespace Palladium.BusinessService.AccountsReceivable
 {
@@ -147,8 +148,9 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// Records the receipt: the payment (numbered on from the user's RC prefix and the next
         /// receipt number), what it pays on each document (ReceiptAmount, plus the discount taken),
         /// the documents it settles, and its journal: the bank (Account) debited with the total,
-        /// the discount to the sales discount account, the customer's receivable credited with what
-        /// the documents took and the deposits account with the rest. From POS, the drawer session
+        /// the discount to the sales discount account, the tax the customer withheld to the accounts
+        /// of its withholding tax code, the customer's receivable credited with what the documents
+        /// took and the deposits account with the rest. From POS, the drawer session
         /// keeps the receipt. Returns the helper with the payment's id and number.
         /// </summary>
         public ReceiptsHelper ReceiptRecord(ReceiptsHelper receiptsHelper, bool isPOSSync = false)
@@ -157,7 +159,9 @@ namespace Palladium.BusinessService.AccountsReceivable
             var lines = (receipt.ReceiptGridData ?? Enumerable.Empty<ReceiptsCustomerEntity>()).Where(l => l.ReceiptAmount != 0 || l.DiscTaken != 0).ToList();
             decimal applied = lines.Sum(l => l.ReceiptAmount);
             decimal discount = lines.Sum(l => l.DiscTaken);
-            decimal deposit = receipt.Total - applied;
+            // The tax the customer withheld (WithholdTaxAmt, kept negative) is paid by the tax taken, not into the bank.
+            decimal withheld = -receipt.WithholdTaxAmt;
+            decimal deposit = receipt.Total + withheld - applied;
             if (deposit < 0)
                 throw new InvalidUserOperationException("The amounts applied (" + applied + ") are more than the receipt total (" + receipt.Total + ").");
             int department = int.TryParse(receipt.DeptAccount, out int dept) ? dept : 0;
@@ -174,6 +178,8 @@ namespace Palladium.BusinessService.AccountsReceivable
                 var journal = new JournalPosting(db, receipt.DocumentDate, JournalPosting.ModuleCustomers, JournalPosting.EntryReceipt, receipt.SourceDoc, receipt.CustNumber + " - " + customer.CustomerDesc);
                 journal.Add(receipt.Account, receipt.Total, false, receipt.SourceDoc, department);
                 journal.Add(JournalPosting.LinkedAccount(db, "SalesDisc"), discount, false, receipt.SourceDoc, department);
+                foreach (var share in SalesService.TaxShares(db, receipt.SelectedWTTaxCode, withheld))
+                    journal.Add(share.Key, Math.Abs(share.Value), share.Value < 0, receipt.SourceDoc, department);
                 journal.Add(ar, applied + discount, true, receipt.SourceDoc, department);
                 journal.Add(deposits, deposit, true, receipt.SourceDoc, department);
                 long journalId = journal.Post();
@@ -189,6 +195,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                     db.Execute("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, lngCustPayID, decAmount, intTransType, decAmtOwingAtTime, bitReversed, decAmountF, bitIsForeign) VALUES (@SQDate, @SQTrans, @SQPay, @SQAmount, @SQType, @SQOwing, 0, 0, 0)",
                         new { SQDate = receipt.DocumentDate, SQTrans = line.LngID, SQPay = receipt.PayID, SQAmount = -(line.ReceiptAmount + line.DiscTaken), SQType = (int)mEnums.PL_CustTransDTType.Payment, SQOwing = line.DueAmountIncl });
                 Settle(db);
+                RefreshCustomer(db, receipt.CustNumber);
                 if (db.Execute("UPDATE tblLastIDs SET lngRCNumber = @SQNum", new { SQNum = number }) == 0)
                     db.Execute("INSERT INTO tblLastIDs (lngRCNumber) VALUES (@SQNum)", new { SQNum = number });
                 if (receipt.FromPOS && Guid.TryParse(receipt.POSDrawerSessionID, out Guid session))
@@ -226,6 +233,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                 db.Execute("UPDATE tblCustTransDT SET bitReversed = 1 WHERE lngCustPayID = @SQPay", new { SQPay = pay });
                 db.Execute("UPDATE tblCustPay SET bitReversed = 1 WHERE lngCustPayID = @SQPay", new { SQPay = pay });
                 Settle(db);
+                RefreshCustomer(db, payment.CustName);
                 db.Commit();
             }
             return Success;
@@ -236,6 +244,18 @@ namespace Palladium.BusinessService.AccountsReceivable
         {
             db.Execute("UPDATE tblCustTrans SET bitSettled = 1 WHERE ISNULL(bitSettled, 0) = 0 AND lngCustTrID IN (SELECT lngCustTrID FROM tblCustTransDT WHERE ISNULL(bitReversed, 0) = 0 GROUP BY lngCustTrID HAVING SUM(decAmount) = 0 AND SUM(ISNULL(decAmountF, 0)) = 0)");
             db.Execute("UPDATE tblCustTrans SET bitSettled = 0 WHERE bitSettled = 1 AND lngCustTrID IN (SELECT lngCustTrID FROM tblCustTransDT WHERE ISNULL(bitReversed, 0) = 0 GROUP BY lngCustTrID HAVING SUM(decAmount) <> 0 OR SUM(ISNULL(decAmountF, 0)) <> 0)");
+        }
+
+        /// <summary>
+        /// Rebuilds the customer's balance (all movements not reversed, home and foreign) and its
+        /// purchases this financial year from its documents, as the program keeps them after postings.
+        /// </summary>
+        internal static void RefreshCustomer(Db db, string customer)
+        {
+            db.Execute("UPDATE tblCustomers SET decBalDue = (SELECT ISNULL(SUM(D.decAmount), 0) FROM tblCustTrans T JOIN tblCustTransDT D ON D.lngCustTrID = T.lngCustTrID WHERE T.strCustName = @SQCust AND ISNULL(D.bitReversed, 0) = 0), " +
+                "decBalDueF = (SELECT ISNULL(SUM(D.decAmountF), 0) FROM tblCustTrans T JOIN tblCustTransDT D ON D.lngCustTrID = T.lngCustTrID WHERE T.strCustName = @SQCust AND ISNULL(D.bitReversed, 0) = 0), " +
+                "decYTDPurch = (SELECT ISNULL(SUM(decTotal), 0) FROM tblInvoiceDoc WHERE strCustName = @SQCust AND ISNULL(bitHistoryTrans, 0) = 0 AND dteJournalDate >= ISNULL((SELECT TOP 1 dteYearStarts FROM tblCompany), '1900-01-01')), " +
+                "dteUpdated = GETDATE() WHERE strCustName = @SQCust", new { SQCust = customer });
         }
 
         /// <summary>Keeps a terminal's receipt (as JSON) until it is sent on to the head office.</summary>

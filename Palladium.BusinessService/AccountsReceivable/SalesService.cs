@@ -14,8 +14,9 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// customer owes the document (tblCustTrans and its first movement in tblCustTransDT), the ledger
     /// takes it through JournalPosting (receivable against each item's revenue account and the tax
     /// accounts of the lines' tax codes, and for stock items the cost from stock to cost of sales),
-    /// and stock leaves the location (tblInvExt). A sale not on account is paid at once into the
-    /// tender's account. Orders, quotes, lay-bys and credit requests (tblOrderDoc, tblOrderDocDT)
+    /// and stock leaves the location (tblInvExt; stock a delivery advice took out is invoiced from the
+    /// delivery advice account instead). A sale not on account is paid at once into the tender's
+    /// account. Orders, quotes, lay-bys and credit requests (tblOrderDoc, tblOrderDocDT)
     /// are kept without posting. The document numbers go on in tblLastIDs.
     /// </summary>
     public partial class SalesService : ServiceBase
@@ -168,7 +169,16 @@ namespace Palladium.BusinessService.AccountsReceivable
                 decimal cost = Math.Round(line.Cost * stockQty, 2);
                 int itemType = row["intType"] == DBNull.Value ? 0 : Convert.ToInt32(row["intType"]);
                 bool stock = (itemType == (int)ItemType.StockItem || itemType == (int)ItemType.Inventory) && !sales.PL_NonIntegratedStock;
-                if (stock)
+                // Stock a delivery advice already took out is invoiced from the delivery advice account at the cost it left at.
+                decimal? delivered = string.IsNullOrEmpty(sales.ExistingDANumber) ? null
+                    : db.Scalar<decimal?>("SELECT SUM(ISNULL(decCOGS, 0)) FROM tblOrderDocDADT WHERE strOrdDADocID = @SQDA AND strPartNumber = @SQPart", new { SQDA = sales.ExistingDANumber, SQPart = line.Number });
+                if (stock && delivered.HasValue)
+                {
+                    cost = delivered.Value;
+                    journal.Add(Convert.ToString(row["intGLExpCOGS"]), Math.Abs(cost), (cost < 0) != credit, sales.DocumentNumber, dept);
+                    journal.Add(JournalPosting.LinkedAccount(db, "DelAdvice"), Math.Abs(cost), (cost >= 0) != credit, sales.DocumentNumber, dept);
+                }
+                else if (stock)
                 {
                     journal.Add(Convert.ToString(row["intGLExpCOGS"]), Math.Abs(cost), (cost < 0) != credit, sales.DocumentNumber, dept);
                     journal.Add(Convert.ToString(row["intGLAsset"]), Math.Abs(cost), (cost >= 0) != credit, sales.DocumentNumber, dept);
@@ -209,6 +219,9 @@ namespace Palladium.BusinessService.AccountsReceivable
             sales.ReceiptsHelper = sales.ReceiptsHelper ?? new ReceiptsHelper();
             sales.ReceiptsHelper.SourceDoc = sales.DocumentNumber;
             sales.ReceiptsHelper.CustPayID = trans;
+            if (!string.IsNullOrEmpty(sales.ExistingDANumber))
+                db.Execute("UPDATE tblOrderDocDA SET bitCleared = 1 WHERE strOrdDADocID = @SQDA", new { SQDA = sales.ExistingDANumber });
+            ReceiptsService.RefreshCustomer(db, sales.CustName);
             if (credit) KeepLastId(db, "lngCNNumber", sales.NextCNNumber);
             else KeepLastId(db, "lngInvNumber", sales.NextInvoiceNumber);
         }
@@ -247,7 +260,7 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// tblTaxDef.intSalesAcct) by their rates; the last tax takes the rounding. A line with tax
         /// but a code with no taxes gives it to no account, which the posting refuses.
         /// </summary>
-        private static List<KeyValuePair<string, decimal>> TaxShares(Db db, string taxCode, decimal tax)
+        internal static List<KeyValuePair<string, decimal>> TaxShares(Db db, string taxCode, decimal tax)
         {
             var shares = new List<KeyValuePair<string, decimal>>();
             if (tax == 0) return shares;

@@ -19,8 +19,9 @@ namespace Palladium.BusinessService.CRM
     {
         private const string All = "<<ALL>>";
         private const string ActivityDocument = "CRM Activity", ActionDocument = "CRM Action";
-        // Columns the activity rows do not carry, or that go elsewhere.
-        private const string ActivityMap = "ActivityID=,CRMItemTypeOptFieldsEntities=";
+        // The field values go to their own table; a new activity takes its id from the database.
+        private const string ActivityMap = "CRMItemTypeOptFieldsEntities=";
+        private const string NewActivityMap = "ActivityID=,CRMItemTypeOptFieldsEntities=";
         private const string ActionColumns = "ActivityID, ActionDescription, AssignTo, ActionType, ActionStatus, DueDate, CreatedUser, CreatedDate, SignText, UpdateDate, UpdatedUser, IsInactive, IsActionReopened, IsNotifyOnSalesDocuments, ActionReopenedUserName, IsCalendar, StartTime, EndTime";
         private const string ActionSelect = "SELECT X.*, A.ActivityName, A.ActivityGroupName, U.strEmail AS EmailId, CAST(CASE WHEN X.DueDate < @SQToday AND ISNULL(X.IsInactive, 0) = 0 THEN 1 ELSE 0 END AS bit) AS IsOverDue FROM tblCRMActivityActions X INNER JOIN tblCRMActivity A ON A.ActivityID = X.ActivityID LEFT JOIN tblUsers U ON U.strUserName = X.AssignTo";
         private const string ActivitySelect = "SELECT A.*, C.strCustDesc AS CustomerDescription, V.strVendDesc AS VendorDescription, I.strDesc AS InventoryItemDescription, G.bitSalesGroup AS IsSalesGroup, CAST(CASE WHEN A.ActivityDueDate < @SQToday AND ISNULL(A.IsInactive, 0) = 0 THEN 1 ELSE 0 END AS bit) AS IsOverDue " +
@@ -43,7 +44,7 @@ namespace Palladium.BusinessService.CRM
             long id;
             using (var db = Open(true))
             {
-                db.Insert("tblCRMActivity", cRMActivityEntity, ActivityMap);
+                db.Insert("tblCRMActivity", cRMActivityEntity, NewActivityMap);
                 id = db.Scalar<long>("SELECT MAX(ActivityID) FROM tblCRMActivity");
                 foreach (var action in cRMActivityEntity.CRMActivityActionEntities ?? new ObservableCollection<CRMActivityActionEntity>())
                 {
@@ -67,7 +68,7 @@ namespace Palladium.BusinessService.CRM
         {
             using (var db = Open(true))
             {
-                db.Upsert("tblCRMActivity", "ActivityID", cRMActivityEntity, "CRMItemTypeOptFieldsEntities=");
+                db.Upsert("tblCRMActivity", "ActivityID", cRMActivityEntity, ActivityMap);
                 SaveFieldValues(db, cRMActivityEntity.ActivityID, cRMActivityEntity.CRMItemTypeOptFieldsEntities);
                 AttachFiles(db, ActivityDocument, cRMActivityEntity.ActivityID, cRMActivityEntity.FileList, cRMActivityEntity.UpdatedUser);
                 db.Commit();

@@ -156,3 +156,130 @@ namespace Palladium.BusinessService
         }
     }
 }
+
+namespace Palladium.BusinessService.Home
+{
+    /// <summary>
+    /// Company bulletins (tblCompanyBulletins) and the users each is addressed to, with whether
+    /// they have read it (tblCompanyBulletinUsers); also who has read the CRM activity
+    /// notifications (tblCRMActivityNotifications).
+    /// </summary>
+    public class CompanyBulletinsService : ServiceBase
+    {
+        private const string NewBulletin = "BulletinId=,CompanyBulletinUser=,IsRead=";
+
+        public string DeleteBulletin(long bulletinID)
+        {
+            using (var db = Open(true))
+            {
+                db.Execute("DELETE FROM tblCompanyBulletinUsers WHERE BulletinId = @SQId", new { SQId = bulletinID });
+                db.Execute("DELETE FROM tblCompanyBulletins WHERE BulletinId = @SQId", new { SQId = bulletinID });
+                db.Commit();
+            }
+            return Success;
+        }
+
+        /// <summary>Adds the bulletin, addressed to its users.</summary>
+        public string SaveBulletin(CompanyBulletinsEntity bullatinRtf)
+        {
+            using (var db = Open(true))
+            {
+                db.Insert("tblCompanyBulletins", bullatinRtf, NewBulletin);
+                long id = db.Scalar<long>("SELECT MAX(BulletinId) FROM tblCompanyBulletins");
+                AddUsers(db, id, bullatinRtf);
+                db.Commit();
+            }
+            return Success;
+        }
+
+        /// <summary>Writes the bulletin over its row; users kept on it keep their read mark, new ones have it unread.</summary>
+        public string UpdateBulletin(CompanyBulletinsEntity bullatinRtf)
+        {
+            using (var db = Open(true))
+            {
+                db.Execute("UPDATE tblCompanyBulletins SET BulletinDate = @BulletinDate, BulletinNote = @BulletinNote, OwnerName = @OwnerName, CRMGroup = @CRMGroup, IsInactive = @IsInactive, UpdatedUser = @UpdatedUser, UpdatedDate = @UpdatedDate WHERE BulletinId = @BulletinId",
+                    Fields(bullatinRtf, "BulletinId,BulletinDate,BulletinNote,OwnerName,CRMGroup,IsInactive,UpdatedUser,UpdatedDate"));
+                var users = (bullatinRtf.CompanyBulletinUser ?? new System.Collections.ObjectModel.ObservableCollection<CompanyBulletinsUserEntity>()).Select(u => u.UserName).ToList();
+                foreach (string user in db.Values<string>("SELECT UserName FROM tblCompanyBulletinUsers WHERE BulletinId = @SQId", new { SQId = bullatinRtf.BulletinId }).Where(u => !users.Contains(u)))
+                    db.Execute("DELETE FROM tblCompanyBulletinUsers WHERE BulletinId = @SQId AND UserName = @SQUser", new { SQId = bullatinRtf.BulletinId, SQUser = user });
+                AddUsers(db, bullatinRtf.BulletinId, bullatinRtf);
+                db.Commit();
+            }
+            return Success;
+        }
+
+        private static void AddUsers(Db db, long id, CompanyBulletinsEntity bulletin)
+        {
+            foreach (var user in bulletin.CompanyBulletinUser ?? new System.Collections.ObjectModel.ObservableCollection<CompanyBulletinsUserEntity>())
+                db.Execute("INSERT INTO tblCompanyBulletinUsers (BulletinId, UserName, IsRead) SELECT @SQId, @SQUser, 0 WHERE NOT EXISTS (SELECT 1 FROM tblCompanyBulletinUsers WHERE BulletinId = @SQId AND UserName = @SQUser)", new { SQId = id, SQUser = user.UserName });
+        }
+
+        /// <summary>The active bulletins up to today as one RTF text, a line each (date, from, and the bulletin's first line).</summary>
+        public string GetBulletin()
+        {
+            var lines = Table("SELECT BulletinDate, OwnerName, BulletinNote FROM tblCompanyBulletins WHERE ISNULL(IsInactive, 0) = 0 AND (BulletinDate IS NULL OR BulletinDate < @SQTomorrow) ORDER BY BulletinDate DESC, BulletinId DESC", new { SQTomorrow = DateTime.Today.AddDays(1) })
+                .Rows.Cast<System.Data.DataRow>().Select(r => Rtf((r["BulletinDate"] is DateTime date ? date.ToShortDateString() + " " : "") + r["OwnerName"] + ": " + PlainFirstLine(r["BulletinNote"] as string))).ToList();
+            return lines.Count == 0 ? string.Empty : @"{\rtf1\ansi " + string.Join(@"\par ", lines) + "}";
+        }
+
+        // The first line of a note's text, its RTF control words left out.
+        private static string PlainFirstLine(string note)
+        {
+            if (string.IsNullOrEmpty(note)) return string.Empty;
+            string text = note;
+            if (note.StartsWith(@"{\rtf"))
+            {
+                text = System.Text.RegularExpressions.Regex.Replace(note, @"\{\\(?:fonttbl|colortbl|stylesheet|info|\*)(?:[^{}]|\{[^{}]*\})*\}", "");
+                text = System.Text.RegularExpressions.Regex.Replace(text, @"\\par[d]?", "\n");
+                text = System.Text.RegularExpressions.Regex.Replace(text, @"\\[a-z]+-?\d* ?|[{}]", "");
+            }
+            return text.Split('\n').Select(l => l.Trim()).FirstOrDefault(l => l.Length > 0) ?? string.Empty;
+        }
+
+        private static string Rtf(string text) => text.Replace(@"\", @"\\").Replace("{", @"\{").Replace("}", @"\}");
+
+        /// <summary>The bulletins the user sees (an administrator all of them), the inactive ones too when asked.</summary>
+        public IEnumerable<CompanyBulletinsEntity> GetBulletinList(bool isInactive, bool isAdmin, string ownerName)
+        {
+            return Query<CompanyBulletinsEntity>("SELECT B.* FROM tblCompanyBulletins B WHERE (@SQInactive = 1 OR ISNULL(B.IsInactive, 0) = 0) AND (@SQAdmin = 1 OR B.OwnerName = @SQUser OR EXISTS (SELECT 1 FROM tblCompanyBulletinUsers U WHERE U.BulletinId = B.BulletinId AND U.UserName = @SQUser)) ORDER BY B.BulletinDate DESC, B.BulletinId DESC",
+                new { SQInactive = isInactive, SQAdmin = isAdmin, SQUser = ownerName });
+        }
+
+        /// <summary>The active bulletins addressed to the user, with whether the user has read each.</summary>
+        public IEnumerable<CompanyBulletinsEntity> GetNotificationListByUser(string ownerName)
+        {
+            return Query<CompanyBulletinsEntity>("SELECT B.*, U.IsRead FROM tblCompanyBulletins B INNER JOIN tblCompanyBulletinUsers U ON U.BulletinId = B.BulletinId WHERE U.UserName = @SQUser AND ISNULL(B.IsInactive, 0) = 0 ORDER BY B.BulletinDate DESC, B.BulletinId DESC", new { SQUser = ownerName });
+        }
+
+        /// <summary>The active bulletins addressed to the user that the user has not read.</summary>
+        public IEnumerable<CompanyBulletinsEntity> GetNotificationByUserADO(string userName) => GetNotificationListByUser(userName).Where(b => !b.IsRead).ToList();
+
+        public IEnumerable<UserEntity> GetUserList() => Query<UserEntity>("SELECT strUserName FROM tblUsers ORDER BY strUserName");
+
+        public IEnumerable<UserEntity> GetBulletinUserByID(long bulletinId) => Query<UserEntity>("SELECT UserName FROM tblCompanyBulletinUsers WHERE BulletinId = @SQId ORDER BY UserName", new { SQId = bulletinId });
+
+        public IEnumerable<CompanyBulletinsNotificationsEntity> GetBulletinReadUnreadUserList(long bulletinId)
+        {
+            return Query<CompanyBulletinsNotificationsEntity>("SELECT BulletinId, UserName, IsRead, ReadDate FROM tblCompanyBulletinUsers WHERE BulletinId = @SQId ORDER BY UserName", new { SQId = bulletinId });
+        }
+
+        /// <summary>Marks the bulletin read (or unread) for the user.</summary>
+        public string UpdateNotificationDetails(CompanyBulletinsNotificationsEntity companyBulletinsNotificationsEntity)
+        {
+            Execute("UPDATE tblCompanyBulletinUsers SET IsRead = @IsRead, ReadDate = @ReadDate WHERE BulletinId = @BulletinId AND UserName = @UserName",
+                Fields(companyBulletinsNotificationsEntity, "IsRead,ReadDate,BulletinId,UserName"));
+            return Success;
+        }
+
+        /// <summary>Records whether the user (UpdatedUser) has read the notification of the CRM activity.</summary>
+        public string UpdateActivityNotificationDetails(CRMActivityEntity cRMActivityNotificationEntity)
+        {
+            using (var db = Open())
+                db.Upsert("tblCRMActivityNotifications", "ActivityID,UserName", new { ActivityID = cRMActivityNotificationEntity.ActivityID, UserName = cRMActivityNotificationEntity.UpdatedUser, NotificationsType = cRMActivityNotificationEntity.NotificationsType, IsRead = cRMActivityNotificationEntity.IsNotificationRead, ReadDate = cRMActivityNotificationEntity.NotificationReadDate });
+            return Success;
+        }
+
+        /// <summary>The users of the CRM group.</summary>
+        public IEnumerable<UserEntity> GetCRMGroupUserList(string activityGroupName) => Query<UserEntity>("SELECT strUserName FROM tblCRMActivityGroupUsers WHERE strActivityGroupName = @SQGroup ORDER BY strUserName", new { SQGroup = activityGroupName });
+    }
+}

@@ -308,6 +308,7 @@ namespace Palladium.BusinessService.PointOfSale
                     SalesService.PayNow(db, sale, trans, receivable, account, amount, tender.Name, 0);
                     db.Execute("INSERT INTO tblInvoiceDocSplitPmt (strInvDocID, strPaymentTypeName, decTotal) VALUES (@SQDoc, @SQTender, @SQAmount)", new { SQDoc = sale.DocumentNumber, SQTender = tender.Name, SQAmount = amount });
                 }
+                ReceiptsService.RefreshCustomer(db, sale.CustName);
                 var session = POSDrawerDropService.Session(sale.PL_POSDrawerSessionID);
                 if (session.HasValue)
                 {

@@ -42,7 +42,7 @@ namespace Palladium.BusinessService.PointOfSale
             new[] { "tblInv", "dteLastUpdated", "strPartNumber" },
             new[] { "tblInvCatSec", "", "strCategory,strUserName" },
             new[] { "tblDiscountMatrix", "", "" },
-            new[] { "tblProfileMenu", "", "strProfileName" },
+            new[] { "tblProfileMenu", "", "intProfileID" },
             new[] { "tblProfileMenuItems", "", "" },
             new[] { "tblPricelistsCatBuyout", "", "" },
             new[] { "tblAccountsLY", "", "intGLNumber" },

@@ -317,3 +317,96 @@ namespace Palladium.BusinessService.Workshop
         }
     }
 }
+
+namespace Palladium.BusinessService.Workshop
+{
+    /// <summary>The workshop picker's lists: serviceable items, job templates and workshop documents (tblWSProcessDoc) by kind.</summary>
+    public class WorkshopDocPickerService : ServiceBase
+    {
+        /// <summary>The items whose code or name holds the search text; the inactive ones too when all are asked for.</summary>
+        public IEnumerable<ServiceableItemsEntity> GetServiceableItems(bool isAllItems, string searchText = "")
+        {
+            return Query<ServiceableItemsEntity>("SELECT I.*, T.ServiceableItemTypeCode FROM tblWSServiceableItems I LEFT JOIN tblWSServiceableItemTypes T ON T.ServiceableItemTypeId = I.ServiceableItemTypeId " +
+                "WHERE (@SQAll = 1 OR ISNULL(I.IsInactive, 0) = 0) AND (@SQSearch IS NULL OR @SQSearch = '' OR I.ServiceableItemCode LIKE '%' + @SQSearch + '%' OR I.ServiceableItemName LIKE '%' + @SQSearch + '%') ORDER BY I.ServiceableItemCode",
+                new { SQAll = isAllItems, SQSearch = searchText });
+        }
+
+        public IEnumerable<JobTemplateEntity> GetJobTemplates(bool isAllJobs) => Query<JobTemplateEntity>("SELECT * FROM tblWSJobTemplate WHERE @SQAll = 1 OR ISNULL(IsInactive, 0) = 0 ORDER BY JobTemplateCode", new { SQAll = isAllJobs });
+
+        /// <summary>The active templates for the item's type.</summary>
+        public IEnumerable<JobTemplateEntity> GetJobTemplatesByServiceableItemCode(string serviceableItemCode)
+        {
+            return Query<JobTemplateEntity>("SELECT J.* FROM tblWSJobTemplate J INNER JOIN tblWSServiceableItemTypes T ON T.ServiceableItemTypeCode = J.ServiceableItemTypeCode INNER JOIN tblWSServiceableItems I ON I.ServiceableItemTypeId = T.ServiceableItemTypeId " +
+                "WHERE I.ServiceableItemCode = @SQCode AND ISNULL(J.IsInactive, 0) = 0 ORDER BY J.JobTemplateCode", new { SQCode = serviceableItemCode });
+        }
+
+        /// <summary>The documents of the kind (WSTransactionType); the cleared ones too when all are asked for, unless only open jobs are wanted.</summary>
+        public IEnumerable<ProcessDocEntity> GetProcessDoc(int docType, bool isAllJobs, bool isFromOpenProcJob)
+        {
+            return Query<ProcessDocEntity>("SELECT * FROM tblWSProcessDoc WHERE DocType = @SQType AND ((@SQAll = 1 AND @SQOpenOnly = 0) OR ISNULL(Cleared, 0) = 0) ORDER BY ProcessDocID DESC",
+                new { SQType = docType, SQAll = isAllJobs, SQOpenOnly = isFromOpenProcJob });
+        }
+
+        /// <summary>The invoice jobs (WSTransactionType.InvoiceJob) still open, or all of them.</summary>
+        public IEnumerable<ProcessDocEntity> GetWSOpenInvoiceJobDoc(bool isAllJobs) => GetProcessDoc((int)WSTransactionType.InvoiceJob, isAllJobs, false);
+
+        /// <summary>The stock issued to workshop jobs (tblManWIP against a workshop document), with the job's owner.</summary>
+        public IEnumerable<WorkshopWIPEntity> GetWorkshopWIPData()
+        {
+            return Query<WorkshopWIPEntity>("SELECT W.strWIPDocID AS WIPDocID, W.dteJournalDate AS JournalDate, W.strJBDocID AS JBDocID, P.OwnerCode, W.lngJourID AS JourID FROM tblManWIP W INNER JOIN tblWSProcessDoc P ON P.ProcessDocID = W.strJBDocID ORDER BY W.strWIPDocID DESC");
+        }
+    }
+
+    public class WorkshopScheduleService : ServiceBase
+    {
+        /// <summary>The technician's workshop documents in the job status.</summary>
+        public IEnumerable<ProcessDocEntity> GetSelectedTechnicianData(string selectedTechnician, int jobStatus)
+        {
+            return Query<ProcessDocEntity>("SELECT * FROM tblWSProcessDoc WHERE Technician = @SQTechnician AND JobStatus = @SQStatus ORDER BY StartTime, ProcessDocID", new { SQTechnician = selectedTechnician, SQStatus = jobStatus });
+        }
+    }
+}
+
+namespace Palladium.BusinessService.Workshop
+{
+    /// <summary>The job template listing: the templates and item types to choose from, and the chosen templates' lines.</summary>
+    public class JobTemplateListReportService : ServiceBase
+    {
+        /// <summary>The templates whose code or description matches the pattern (when searching); the inactive ones only when asked for.</summary>
+        public IEnumerable<JobTemplateEntity> LoadJobTempleteList(bool isCheckedSearch, string searchText, bool isInactive)
+        {
+            return Query<JobTemplateEntity>("SELECT * FROM tblWSJobTemplate WHERE (@SQSearching = 0 OR JobTemplateCode LIKE @SQSearch OR JobTemplateDescription LIKE @SQSearch) AND (@SQInactive = 1 OR ISNULL(IsInactive, 0) = 0) ORDER BY JobTemplateCode",
+                new { SQSearching = isCheckedSearch, SQSearch = searchText, SQInactive = isInactive });
+        }
+
+        public IEnumerable<ServiceableItemTypesEntity> LoadServiceableItemTypeList(bool isCheckedSearch, string searchText, bool isInactive)
+        {
+            return Query<ServiceableItemTypesEntity>("SELECT * FROM tblWSServiceableItemTypes WHERE (@SQSearching = 0 OR ServiceableItemTypeCode LIKE @SQSearch OR ServiceableItemTypeDescription LIKE @SQSearch) AND (@SQInactive = 1 OR ISNULL(IsInactive, 0) = 0) ORDER BY ServiceableItemTypeCode",
+                new { SQSearching = isCheckedSearch, SQSearch = searchText, SQInactive = isInactive });
+        }
+
+        /// <summary>
+        /// The lines of the templates chosen by id (comma list) and of those for the item types
+        /// chosen by id; an empty list chooses none of its kind, both empty choose every template.
+        /// The summary gives the templates without their lines.
+        /// </summary>
+        public IEnumerable<WSJobTemplateListingReportEntity> GetJobTemplateListReportData(string jobTemplateList, string serviceableItemTypeList, bool isSummary)
+        {
+            var templates = Ids(jobTemplateList);
+            var types = Ids(serviceableItemTypeList);
+            var fields = new Dictionary<string, object>();
+            for (int i = 0; i < templates.Count; i++) fields["SQT" + i] = templates[i];
+            for (int i = 0; i < types.Count; i++) fields["SQS" + i] = types[i];
+            var choices = new List<string>();
+            if (templates.Count > 0) choices.Add("J.JobTemplateID IN (" + string.Join(", ", templates.Select((t, i) => "@SQT" + i)) + ")");
+            if (types.Count > 0) choices.Add("T.ServiceableItemTypeId IN (" + string.Join(", ", types.Select((t, i) => "@SQS" + i)) + ")");
+            string where = choices.Count == 0 ? "" : " WHERE " + string.Join(" OR ", choices);
+            string lines = isSummary ? "" : " LEFT JOIN tblWSJobTemplateDT D ON D.JobTemplateID = J.JobTemplateID";
+            string lineColumns = isSummary ? "" : ", D.PartNumber, D.PartDesc, D.ItemType, D.Location, D.Qty";
+            return Query<WSJobTemplateListingReportEntity>("SELECT J.JobTemplateCode, J.JobTemplateDescription, J.ServiceableItemTypeCode, T.ServiceableItemTypeDescription" + lineColumns +
+                " FROM tblWSJobTemplate J LEFT JOIN tblWSServiceableItemTypes T ON T.ServiceableItemTypeCode = J.ServiceableItemTypeCode" + lines + where + " ORDER BY J.JobTemplateCode" + (isSummary ? "" : ", D.[LineNo]"), fields);
+        }
+
+        private static List<long> Ids(string list) => (list ?? "").Split(',').Select(s => s.Trim()).Where(s => s.Length > 0).Select(long.Parse).ToList();
+    }
+}

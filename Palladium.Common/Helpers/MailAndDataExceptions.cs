@@ -6,6 +6,11 @@ namespace Palladium.Common.Helpers
     /// </summary>
     public class NoDataFoundException : NorreLio.Palladium.Common.Settings.NoDataFoundException
     {
+        public NoDataFoundException()
+            : base("No data was found for your selection.")
+        {
+        }
+
         public NoDataFoundException(string message)
             : base(message)
         {

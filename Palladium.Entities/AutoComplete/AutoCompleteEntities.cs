@@ -31,24 +31,24 @@ namespace Palladium.Entities.AutoComplete
     {
         private string _changeUserData;
         public string ChangeUserData { get => _changeUserData; set => Set(ref _changeUserData, value); }
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
     }
 
     public partial class OfflineInvoiceDTEntity : BaseEntity
     {
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
         private string _invoiceData;
         public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
     }
 
     public partial class OfflineOrderAndQuoteDTEntity : BaseEntity
     {
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
-        private string _documentType;
-        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
+        private int _documentType;
+        public int DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private string _invoiceData;
         public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
     }
@@ -59,7 +59,7 @@ namespace Palladium.Entities.AutoComplete
         public decimal ReceiptAmount { get => _receiptAmount; set => Set(ref _receiptAmount, value); }
         private decimal _depositAmount;
         public decimal DepositAmount { get => _depositAmount; set => Set(ref _depositAmount, value); }
-        private string _balanceDue;
-        public string BalanceDue { get => _balanceDue; set => Set(ref _balanceDue, value); }
+        private decimal _balanceDue;
+        public decimal BalanceDue { get => _balanceDue; set => Set(ref _balanceDue, value); }
     }
 }

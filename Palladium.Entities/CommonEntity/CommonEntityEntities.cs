@@ -53,14 +53,14 @@ namespace Palladium.Entities.CommonEntity
     {
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _valueFrom;
-        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
-        private string _valueTo;
-        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
+        private decimal _valueFrom;
+        public decimal ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
+        private decimal _valueTo;
+        public decimal ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _specialValue;
         public decimal SpecialValue { get => _specialValue; set => Set(ref _specialValue, value); }
-        private decimal _applyTax;
-        public decimal ApplyTax { get => _applyTax; set => Set(ref _applyTax, value); }
+        private bool _applyTax;
+        public bool ApplyTax { get => _applyTax; set => Set(ref _applyTax, value); }
     }
 
     public partial class DeliveryCostHelperEntity : BaseEntity
@@ -109,6 +109,8 @@ namespace Palladium.Entities.CommonEntity
         public string RequestData { get => _requestData; set => Set(ref _requestData, value); }
         private string _responseData;
         public string ResponseData { get => _responseData; set => Set(ref _responseData, value); }
+        private string _invoiceDoc;
+        public string InvoiceDoc { get => _invoiceDoc; set => Set(ref _invoiceDoc, value); }
     }
 
     public partial class EFDRegisterSettingsEntity : BaseEntity
@@ -245,8 +247,8 @@ namespace Palladium.Entities.CommonEntity
         public decimal IntVAT { get => _intVAT; set => Set(ref _intVAT, value); }
         private decimal _intTotal;
         public decimal IntTotal { get => _intTotal; set => Set(ref _intTotal, value); }
-        private string _intBillTrackingDTEntityList;
-        public string IntBillTrackingDTEntityList { get => _intBillTrackingDTEntityList; set => Set(ref _intBillTrackingDTEntityList, value); }
+        private List<IntBillTrackingDTEntity> _intBillTrackingDTEntityList;
+        public List<IntBillTrackingDTEntity> IntBillTrackingDTEntityList { get => _intBillTrackingDTEntityList; set => Set(ref _intBillTrackingDTEntityList, value); }
     }
 
     public partial class InterestItemEntity : BaseEntity
@@ -365,10 +367,10 @@ namespace Palladium.Entities.CommonEntity
         public int Type { get => _type; set => Set(ref _type, value); }
         private bool _applyDisc;
         public bool ApplyDisc { get => _applyDisc; set => Set(ref _applyDisc, value); }
-        private string _valueFrom;
-        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
-        private string _valueTo;
-        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
+        private decimal _valueFrom;
+        public decimal ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
+        private decimal _valueTo;
+        public decimal ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _discPerc;
         public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private string _partNumber;

@@ -323,22 +323,22 @@ namespace Palladium.Entities.PointOfSale
 
     public partial class OfflineDrawersDTEntity : BaseEntity
     {
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
         private string _drawerData;
         public string DrawerData { get => _drawerData; set => Set(ref _drawerData, value); }
-        private string _drawerActionType;
-        public string DrawerActionType { get => _drawerActionType; set => Set(ref _drawerActionType, value); }
+        private int _drawerActionType;
+        public int DrawerActionType { get => _drawerActionType; set => Set(ref _drawerActionType, value); }
     }
 
     public partial class OfflineReceiptsDTEntity : BaseEntity
     {
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
         private string _receiptsData;
         public string ReceiptsData { get => _receiptsData; set => Set(ref _receiptsData, value); }
-        private string _receiptActionType;
-        public string ReceiptActionType { get => _receiptActionType; set => Set(ref _receiptActionType, value); }
+        private int _receiptActionType;
+        public int ReceiptActionType { get => _receiptActionType; set => Set(ref _receiptActionType, value); }
     }
 
     public partial class POSCloseDrawerHelperEntity : BaseEntity

@@ -99,7 +99,7 @@ Partial Public Class frmMain
         Application.DoEvents()
 
         Dim _thread As New System.Threading.Thread(
-                Sub() _SyncOfflinePos.Sync()
+                Sub() _SyncOfflinePos.ApplyManualSync()
                 )
         Dim _exception As Exception = Nothing
         ' Must be set before Start, which throws otherwise.

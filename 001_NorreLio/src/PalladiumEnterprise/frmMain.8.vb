@@ -662,6 +662,7 @@ Partial Public Class frmMain
             ErrorDialog.Show(ex, Me, False)
         End Try
 
+        If cn.State <> ConnectionState.Open Then cn.Open()
         Dim cmdCurrency As New SqlClient.SqlCommand("SELECT tblCountries.strTelCode FROM tblCompany INNER JOIN tblCountries ON tblCompany.strCountryCode = tblCountries.strCountryCode", cn)
         Using dr = cmdCurrency.ExecuteReader
             ' With no matching company country, the telephone code is empty.
@@ -688,6 +689,7 @@ Partial Public Class frmMain
             End If
             dr.Close()
         End Using
+        cn.Close()
 
         ' Delete, backup and restore are shown only when SQL Server runs on this machine. The
         ' user's CoFileHandling right decides whether they are enabled.

@@ -73,7 +73,7 @@ namespace Palladium.ViewModels.CRM
         public delegate void dlgtOpenAttchmentDailog();
         public event dlgtOpenAttchmentDailog EventOpenAttchmentDailog;
 
-        public delegate void dlgtOpenEnquiriesDailog(SelectedQuotesViewModel selectedQuotesViewModelObj);
+        public delegate void dlgtOpenEnquiriesDailog(BrowserARViewModel selectedQuotesViewModelObj);
         public event dlgtOpenEnquiriesDailog EventOpenEnquiriesDailog;
 
         public delegate void DlgtOpenGoogleMapForm();

@@ -6,6 +6,7 @@ using System.Threading.Tasks;
 using Palladium.Entities;
 using System.Collections.ObjectModel;
 using Palladium.DataAccess.Repository.SMS;
+using Palladium.DataAccess.Repository;
 using Microsoft.VisualBasic;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;

@@ -1049,9 +1049,15 @@ CREATE TABLE [dbo].[tblCountries] (
 )
 GO
 
+-- In the order of frmCompanyOptions' positional INSERT.
 CREATE TABLE [dbo].[tblSMSControl] (
-    [strCountryTelCode] nvarchar(100) NULL,
-    [lngReceiveID] bigint NULL
+    [strSMSUser] nvarchar(255) NULL,
+    [strSMSPwd] nvarchar(255) NULL,
+    [bitDisable] bit NULL DEFAULT 0,
+    [lngReceiveID] bigint NULL,
+    [strProvider] nvarchar(100) NULL,
+    [strSender] nvarchar(100) NULL,
+    [strCountryTelCode] nvarchar(100) NULL
 )
 GO
 
@@ -1192,6 +1198,8 @@ CREATE TABLE [dbo].[tblVendors] (
 )
 GO
 
+-- In the order of frmCustomers' positional INSERT (94 values); bitExclCommission and the
+-- columns added later by ALTER follow.
 CREATE TABLE [dbo].[tblCustomers] (
     [strCustName] nvarchar(255) NOT NULL,
     [strStreet1] nvarchar(100) NULL,
@@ -1209,11 +1217,24 @@ CREATE TABLE [dbo].[tblCustomers] (
     [decYTDPurch] decimal(19,4) NULL DEFAULT 0,
     [decOpenOrders] decimal(19,4) NULL DEFAULT 0,
     [intDelMethod] int NULL,
+    [bitCreditCtrl] bit NULL DEFAULT 0,
+    [decCreditLimit] decimal(19,4) NULL DEFAULT 0,
+    [bitCreditHold] bit NULL DEFAULT 0,
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteUpdated] datetime NULL,
     [strContact] nvarchar(100) NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
     [strTaxCode] nvarchar(100) NULL,
     [dteSince] datetime NULL,
     [strNotes] nvarchar(max) NULL,
+    [strPricelist] nvarchar(100) NULL,
     [uID] uniqueidentifier NULL,
+    [decIntRate] decimal(19,4) NULL DEFAULT 0,
     [strCustDesc] nvarchar(255) NULL,
     [strCountry] nvarchar(100) NULL,
     [strTerm] nvarchar(100) NULL,
@@ -1222,70 +1243,60 @@ CREATE TABLE [dbo].[tblCustomers] (
     [decBalDueF] decimal(19,4) NULL DEFAULT 0,
     [decYTDPurchF] decimal(19,4) NULL DEFAULT 0,
     [decOpenOrdersF] decimal(19,4) NULL DEFAULT 0,
-    [strField1] nvarchar(100) NULL,
-    [strField2] nvarchar(100) NULL,
-    [strField3] nvarchar(100) NULL,
-    [strField4] nvarchar(100) NULL,
-    [strField5] nvarchar(100) NULL,
-    [strField6] nvarchar(100) NULL,
     [strField7] nvarchar(100) NULL,
     [strField8] nvarchar(100) NULL,
     [strField9] nvarchar(100) NULL,
     [strField10] nvarchar(100) NULL,
     [strField11] nvarchar(100) NULL,
     [strField12] nvarchar(100) NULL,
+    [strEmailInv] nvarchar(255) NULL,
+    [strEmailStat] nvarchar(255) NULL,
     [strCustCategory] nvarchar(100) NULL,
     [strCountryCode] nvarchar(100) NULL,
     [strTenderType] nvarchar(100) NULL,
     [decTradeDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decCreditLimitOverride] decimal(19,4) NULL DEFAULT 0,
+    [dteCreditLimitExpiryDate] datetime NULL,
+    [intPartialBackorders] int NULL,
     [bitWithholdTax] bit NULL DEFAULT 0,
     [strWithholdTaxCode] nvarchar(100) NULL,
-    [bitCreditCtrl] bit NULL DEFAULT 0,
-    [bitCreditHold] bit NULL DEFAULT 0,
-    [bitInactive] bit NULL DEFAULT 0,
-    [bitInvWorkflowDA] bit NULL DEFAULT 0,
-    [bitInvWorkflowNew] bit NULL DEFAULT 0,
-    [bitInvWorkflowSO] bit NULL DEFAULT 0,
+    [strINVFormDocName] nvarchar(255) NULL,
+    [strORDFormDocName] nvarchar(255) NULL,
     [bitMatrixType] bit NULL DEFAULT 0,
-    [blnIsSynctwebstore] bit NULL DEFAULT 0,
-    [decCreditLimit] decimal(19,4) NULL DEFAULT 0,
-    [decCreditLimitOverride] decimal(19,4) NULL DEFAULT 0,
-    [decIntRate] decimal(19,4) NULL DEFAULT 0,
-    [decTotal] decimal(19,4) NULL DEFAULT 0,
-    [dteCreditLimitExpiryDate] datetime NULL,
-    [dteUpdated] datetime NULL,
-    [imgPicture] varbinary(max) NULL,
-    [intGLNumberAR] nvarchar(50) NULL,
-    [intGLNumberDeposit] nvarchar(50) NULL,
-    [intNAPrintMethod] int NULL,
-    [intPartialBackorders] int NULL,
+    [strMatrixType] nvarchar(100) NULL,
+    [strParentCust] nvarchar(100) NULL,
+    [strValueBased] nvarchar(100) NULL,
+    [bitInvWorkflowNew] bit NULL DEFAULT 0,
+    [bitInvWorkflowDA] bit NULL DEFAULT 0,
+    [bitInvWorkflowSO] bit NULL DEFAULT 0,
+    [strWebsite] nvarchar(100) NULL,
+    [strRSTTerminalSync] nvarchar(100) NULL,
     [strContact2] nvarchar(100) NULL,
-    [strDelMethodCode] nvarchar(100) NULL,
-    [strDocPassword] nvarchar(100) NULL,
-    [strEmailInv] nvarchar(255) NULL,
+    [strSuburb] nvarchar(100) NULL,
     [strEmailOso] nvarchar(255) NULL,
-    [strEmailStat] nvarchar(255) NULL,
-    [strFacebook] nvarchar(100) NULL,
+    [intNAPrintMethod] int NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
     [strField13] nvarchar(100) NULL,
     [strField14] nvarchar(100) NULL,
     [strField15] nvarchar(100) NULL,
     [strField16] nvarchar(100) NULL,
+    [strFacebook] nvarchar(100) NULL,
+    [strLinkedIn] nvarchar(100) NULL,
     [strField17] nvarchar(100) NULL,
     [strField18] nvarchar(100) NULL,
-    [strINVFormDocName] nvarchar(255) NULL,
-    [strKenyaCustPin] nvarchar(100) NULL,
-    [strLinkedIn] nvarchar(100) NULL,
-    [strMatrixType] nvarchar(100) NULL,
-    [strORDFormDocName] nvarchar(255) NULL,
-    [strParentCust] nvarchar(100) NULL,
-    [strPricelist] nvarchar(100) NULL,
-    [strRSTTerminalSync] nvarchar(100) NULL,
-    [strSuburb] nvarchar(100) NULL,
-    [strValueBased] nvarchar(100) NULL,
-    [strWebsite] nvarchar(100) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [strEComPassword] nvarchar(255) NULL,
+    [dteCreated] datetime NULL,
+    [strGeoCord] nvarchar(255) NULL,
+    [intGLNumberAR] nvarchar(50) NULL,
+    [intGLNumberDeposit] nvarchar(50) NULL,
+    [imgPicture] varbinary(max) NULL,
+    [strDocPassword] nvarchar(100) NULL,
+    [blnIsSynctwebstore] bit NULL DEFAULT 0,
     [strWebstoreEmail] nvarchar(255) NULL,
-    CONSTRAINT [PK_tblCustomers] PRIMARY KEY ([strCustName]),
-    [bitExclCommission] bit NULL DEFAULT 0
+    [strKenyaCustPin] nvarchar(100) NULL,
+    [bitExclCommission] bit NULL DEFAULT 0,
+    CONSTRAINT [PK_tblCustomers] PRIMARY KEY ([strCustName])
 )
 GO
 
@@ -1632,14 +1643,16 @@ CREATE TABLE [dbo].[tblPriceListsByDate] (
     [dteStartDate] datetime NULL,
     [dteFinishDate] datetime NULL,
     [bitInactive] bit NULL DEFAULT 0,
+    [dteLastUpdated] datetime NULL,
     CONSTRAINT [PK_tblPriceListsByDate] PRIMARY KEY ([uidPriceBasedID])
 )
 GO
 
+-- In the order of frmInvPricelist's positional INSERT ... SELECT.
 CREATE TABLE [dbo].[tblInvPrice] (
+    [uidPriceBasedID] uniqueidentifier NOT NULL,
     [strPartNumber] nvarchar(50) NOT NULL,
     [strPricelist] nvarchar(100) NOT NULL,
-    [uidPriceBasedID] uniqueidentifier NOT NULL,
     [decSelling] decimal(19,4) NULL DEFAULT 0,
     [decEstLocalCost] decimal(19,4) NULL DEFAULT 0,
     [decEstImportCost] decimal(19,4) NULL DEFAULT 0,
@@ -1647,6 +1660,9 @@ CREATE TABLE [dbo].[tblInvPrice] (
     [dtePromotionalStartDate] datetime NULL,
     [dtePromotionalEndDate] datetime NULL,
     [decPromotionalPrice] decimal(19,4) NULL DEFAULT 0,
+    [dteLastUpdated] datetime NULL,
+    [bitCashPricing] bit NULL DEFAULT 0,
+    [decCashPrice] decimal(19,4) NULL DEFAULT 0,
     CONSTRAINT [PK_tblInvPrice] PRIMARY KEY ([strPartNumber], [strPricelist], [uidPriceBasedID])
 )
 GO
@@ -2959,6 +2975,8 @@ CREATE TABLE [dbo].[tblBankManagerImports] (
     [decAmount] decimal(19,4) NULL DEFAULT 0,
     [strMappingName] nvarchar(255) NULL,
     [lngGroupId] bigint NULL,
+    [YodleeReference] nvarchar(255) NULL,
+    [strReference] nvarchar(255) NULL,
     CONSTRAINT [PK_tblBankManagerImports] PRIMARY KEY ([lngId])
 )
 GO
@@ -3027,6 +3045,7 @@ GO
 
 CREATE TABLE [dbo].[tblCenterAccts] (
     [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [intGLNumber] nvarchar(50) NULL,
     [uidCenterID] uniqueidentifier NULL,
     CONSTRAINT [PK_tblCenterAccts] PRIMARY KEY ([lngId])
 )
@@ -3158,7 +3177,7 @@ CREATE TABLE [dbo].[tblCNApprovalTracking] (
     [dteDateofApproval] datetime NULL,
     [strDeclineReasonCodeText] nvarchar(255) NULL,
     [blnShowStatus] bit NULL DEFAULT 0,
-    [strNewCNDocID] nvarchar(100) NULL
+    [strNewCNDocID] AS ([strCreditReqDocID])
 )
 GO
 
@@ -4100,11 +4119,20 @@ CREATE TABLE [dbo].[tblGLApprovalsUserTracking] (
 )
 GO
 
+-- The approval tracking tables follow the program's positional INSERTs (document, approval stamp,
+-- total, creator, approver, dates, decline reason, shown); nothing writes the approved document's
+-- number, which keeps the request's number, so it is computed.
 CREATE TABLE [dbo].[tblGLApprovalTracking] (
     [strGLDocID] nvarchar(100) NULL,
-    [strNewGLDocID] nvarchar(100) NULL,
+    [col2] nvarchar(255) NULL,
+    [decDocTotalIncl] decimal(19,4) NULL DEFAULT 0,
+    [strDocCreatorUsername] nvarchar(100) NULL,
     [strApproverUsername] nvarchar(100) NULL,
-    [blnShowStatus] bit NULL DEFAULT 0
+    [dteDocCreationDate] datetime NULL,
+    [dteDateofApproval] datetime NULL,
+    [strDeclineReasonCodeText] nvarchar(255) NULL,
+    [blnShowStatus] bit NULL DEFAULT 0,
+    [strNewGLDocID] AS ([strGLDocID])
 )
 GO
 
@@ -4972,7 +5000,13 @@ GO
 CREATE TABLE [dbo].[tblInvoiceDocSplitPmt] (
     [strInvDocID] nvarchar(100) NULL,
     [strPaymentTypeName] nvarchar(255) NULL,
-    [decTotal] decimal(19,4) NULL DEFAULT 0
+    [intGLNumber] nvarchar(50) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [strReference] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [decTotalF] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -5469,9 +5503,13 @@ GO
 
 CREATE TABLE [dbo].[tblJournalEntryDocCBRE] (
     [strREName] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
     [dteLastProcDate] datetime NULL,
+    [strDesc] nvarchar(255) NULL,
     [strComment] nvarchar(max) NULL,
-    [bitPosted] bit NULL DEFAULT 0,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
+    [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [intUpdateBank] int NULL,
     [strCurrency] nvarchar(100) NULL
 )
 GO
@@ -5524,11 +5562,10 @@ GO
 
 CREATE TABLE [dbo].[tblJournalEntryDocRE] (
     [strREName] nvarchar(255) NULL,
-    [col2] nvarchar(255) NULL,
+    [dteLastProcDate] datetime NULL,
     [strComment] nvarchar(max) NULL,
     [strCurrency] nvarchar(100) NULL,
-    [bitPosted] bit NULL DEFAULT 0,
-    [dteLastProcDate] datetime NULL
+    [bitPosted] bit NULL DEFAULT 0
 )
 GO
 
@@ -7073,6 +7110,7 @@ CREATE TABLE [dbo].[tblPaymentPlan] (
 GO
 
 CREATE TABLE [dbo].[tblPaymentPlanDeposit] (
+    [strInvDocID] nvarchar(100) NULL,
     [strPaymentTypeName] nvarchar(255) NULL,
     [intGLNumber] nvarchar(50) NULL,
     [decTotal] decimal(19,4) NULL DEFAULT 0,
@@ -7080,8 +7118,7 @@ CREATE TABLE [dbo].[tblPaymentPlanDeposit] (
     [strCurrency] nvarchar(100) NULL,
     [bitIsForeign] bit NULL DEFAULT 0,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [decTotalF] decimal(19,4) NULL DEFAULT 0,
-    [strInvDocID] nvarchar(100) NULL
+    [decTotalF] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -7158,7 +7195,7 @@ CREATE TABLE [dbo].[tblPOApprovalTracking] (
     [dteDateofApproval] datetime NULL,
     [strDeclineReasonCodeText] nvarchar(255) NULL,
     [blnShowStatus] bit NULL DEFAULT 0,
-    [strNewPODocID] nvarchar(100) NULL
+    [strNewPODocID] AS ([strReqQuoteDocID])
 )
 GO
 
@@ -7219,7 +7256,8 @@ CREATE TABLE [dbo].[tblPriceData] (
     [strDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
     [bitPriceIncl] bit NULL DEFAULT 0,
-    [strTaxCode] nvarchar(100) NULL
+    [strTaxCode] nvarchar(100) NULL,
+    [dteLastUpdated] datetime NULL
 )
 GO
 
@@ -7242,7 +7280,6 @@ CREATE TABLE [dbo].[tblPricelistsCat] (
     [strPricelist] nvarchar(100) NULL,
     [strCategory] nvarchar(100) NULL,
     [decMarkup] decimal(19,4) NULL DEFAULT 0,
-    [col5] nvarchar(255) NULL,
     [dteRowUpdated] datetime NULL
 )
 GO
@@ -7966,36 +8003,37 @@ CREATE TABLE [dbo].[tblToDo] (
 )
 GO
 
+-- In the order of frmTradeDiscountMatrix's positional INSERTs (a copy inserts the new type, '', 0,
+-- 0, the time).
 CREATE TABLE [dbo].[tblTradeDiscMatrix] (
-    [strMatrixTypeCopy] nvarchar(100) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
-    [col5] nvarchar(255) NULL,
     [strMatrixType] nvarchar(100) NULL,
     [strDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
-    [bitApplyDisc] bit NULL DEFAULT 0
+    [bitApplyDisc] bit NULL DEFAULT 0,
+    [dteLastUpdated] datetime NULL
 )
 GO
 
+-- In the order of frmTradeDiscountMatrix's positional INSERTs.
 CREATE TABLE [dbo].[tblTradeDiscMatrixTypes] (
+    [uidMatrixID] uniqueidentifier NULL,
+    [strMatrixType] nvarchar(100) NULL,
     [dteStartDate] datetime NULL,
     [dteFinishDate] datetime NULL,
-    [strMatrixType] nvarchar(100) NULL,
-    [uidMatrixID] uniqueidentifier NULL,
-    [bitInactive] bit NULL DEFAULT 0
+    [bitInactive] bit NULL DEFAULT 0,
+    [dteLastUpdated] datetime NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblTradeDiscMatrixTypesDT] (
+    [uidMatrixID] uniqueidentifier NULL,
+    [intType] tinyint NULL,
+    [intLineNo] int NULL,
     [decValueFROM] decimal(19,4) NULL DEFAULT 0,
     [decValueTo] decimal(19,4) NULL DEFAULT 0,
     [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
-    [uidMatrixID] uniqueidentifier NULL,
     [strPartNumber] nvarchar(100) NULL,
-    [intType] tinyint NULL,
-    [intLineNo] int NULL
+    [dteLastUpdated] datetime NULL
 )
 GO
 
@@ -21457,4 +21495,1569 @@ ALTER TABLE [dbo].[tblCustomers] ADD [strCustomerTPIN] nvarchar(100) NULL
 GO
 
 ALTER TABLE [dbo].[tblOrderDoc] ADD [uidSessionID] uniqueidentifier NULL
+GO
+
+-- An installment plan's terms (tblPaymentPlan holds one plan per invoice)
+ALTER TABLE [dbo].[tblPaymentPlan] ADD [strCustName] nvarchar(255) NULL, [intInstallmentPeriod] int NULL, [decDeposit] decimal(19,4) NULL DEFAULT 0, [dteFirstInstallmentDate] datetime NULL, [decInstallmentAmount] decimal(19,4) NULL DEFAULT 0, [decLastInstallment] decimal(19,4) NULL DEFAULT 0, [decInterestRate] decimal(19,4) NULL DEFAULT 0, [decInsuranceRate] decimal(19,4) NULL DEFAULT 0, [decTotal] decimal(19,4) NULL DEFAULT 0
+GO
+
+-- ===================== Pickers of the main program (001 frmCustomerPickerNew, frmVendorPickerNew, frmEmployeePicker) =====================
+-- One page (@PageSize rows, page @PageNum from 1) of the customers, each row carrying the count of
+-- all matching customers in [Total]. The foreign-revaluation path of the picker copies the first 15
+-- columns by position (name, description, city, phone, fields 1-6, currency, symbol, balance,
+-- foreign balance, inactive); the balances are text, the currency symbol, a space, then the amount.
+-- @Option: 1 all, 2 with open orders, 3 with balances. @IsActive 1 (Show Inactive) keeps the inactive
+-- customers too. Without @SQCurrency every currency is listed. @CheckNationalAcc keeps the customers
+-- printed by that national-account method. @SQUserName keeps the customers whose category is open to
+-- the user (a category with no rows in tblCustomerCatSec is open to all). In revaluation mode
+-- (@IsForeignCurrencyRevaluation) only foreign customers that are not already in @lstGridAccount are
+-- listed, with their balances as at @dteRevaluationDate.
+CREATE PROCEDURE [dbo].[SPGetCustomers]
+    @IsActive bit = 0,
+    @IsInvoice bit = 0,
+    @HomeCurrencyCode nvarchar(20) = NULL,
+    @SQCurrency nvarchar(20) = NULL,
+    @CheckNationalAcc int = NULL,
+    @SQUserName nvarchar(50) = NULL,
+    @Option int = 1,
+    @IsForeignCurrencyRevaluation bit = 0,
+    @dteRevaluationDate datetime = NULL,
+    @lstGridAccount nvarchar(max) = NULL,
+    @SQSearchText nvarchar(500) = NULL,
+    @PageSize int = 12,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @Reval bit = ISNULL(@IsForeignCurrencyRevaluation, 0);
+    DECLARE @HomeSymbol nvarchar(10) = ISNULL((SELECT TOP 1 [strCurrSymbol] FROM [dbo].[tblCurrency] WHERE [strCurrency] = @HomeCurrencyCode), '');
+    WITH c AS (
+        SELECT k.[strCustName], k.[strCustDesc], k.[strCity], k.[strPhone], k.[strField1], k.[strField2], k.[strField3], k.[strField4], k.[strField5], k.[strField6],
+            ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) AS [strCurrency],
+            CASE WHEN @Reval = 1 THEN ISNULL((SELECT SUM(d.[decAmount]) FROM [dbo].[tblCustTrans] t INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+                    WHERE t.[strCustName] = k.[strCustName] AND d.[dteJournalDate] <= @dteRevaluationDate AND ISNULL(d.[bitReversed], 0) = 0), 0) ELSE ISNULL(k.[decBalDue], 0) END AS [decBal],
+            CASE WHEN @Reval = 1 THEN ISNULL((SELECT SUM(d.[decAmountF]) FROM [dbo].[tblCustTrans] t INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+                    WHERE t.[strCustName] = k.[strCustName] AND d.[dteJournalDate] <= @dteRevaluationDate AND ISNULL(d.[bitReversed], 0) = 0), 0) ELSE ISNULL(k.[decBalDueF], 0) END AS [decBalF],
+            ISNULL(k.[bitInactive], 0) AS [bitInactive]
+        FROM [dbo].[tblCustomers] k
+        WHERE (ISNULL(@IsActive, 0) = 1 OR ISNULL(k.[bitInactive], 0) = 0)
+          AND (ISNULL(@SQCurrency, '') = '' OR ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) = @SQCurrency)
+          AND (@CheckNationalAcc IS NULL OR k.[intNAPrintMethod] = @CheckNationalAcc)
+          AND (@SQUserName IS NULL OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = k.[strCustCategory])
+               OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = k.[strCustCategory] AND s.[strUserName] = @SQUserName))
+          AND (@Reval = 1 OR ISNULL(@Option, 1) = 1 OR (@Option = 2 AND ISNULL(k.[decOpenOrders], 0) <> 0) OR (@Option = 3 AND ISNULL(k.[decBalDue], 0) <> 0))
+          AND (@Reval = 0 OR (ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) <> @HomeCurrencyCode
+               AND k.[strCustName] NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](ISNULL(@lstGridAccount, ''), ','))))
+          AND (ISNULL(@SQSearchText, '') = '' OR k.[strCustName] LIKE '%' + @SQSearchText + '%' OR k.[strCustDesc] LIKE '%' + @SQSearchText + '%' OR k.[strCity] LIKE '%' + @SQSearchText + '%'
+               OR k.[strPhone] LIKE '%' + @SQSearchText + '%' OR k.[strField1] LIKE '%' + @SQSearchText + '%' OR k.[strField2] LIKE '%' + @SQSearchText + '%' OR k.[strField3] LIKE '%' + @SQSearchText + '%'
+               OR k.[strField4] LIKE '%' + @SQSearchText + '%' OR k.[strField5] LIKE '%' + @SQSearchText + '%' OR k.[strField6] LIKE '%' + @SQSearchText + '%')
+    )
+    SELECT c.[strCustName], c.[strCustDesc], c.[strCity], c.[strPhone], c.[strField1], c.[strField2], c.[strField3], c.[strField4], c.[strField5], c.[strField6], c.[strCurrency],
+        ISNULL(y.[strCurrSymbol], @HomeSymbol) AS [strCurrSymbol],
+        @HomeSymbol + ' ' + CONVERT(nvarchar(40), CAST(c.[decBal] AS decimal(19,2))) AS [decBalDue],
+        ISNULL(y.[strCurrSymbol], @HomeSymbol) + ' ' + CONVERT(nvarchar(40), CAST(c.[decBalF] AS decimal(19,2))) AS [decBalDueF],
+        CAST(c.[bitInactive] AS bit) AS [bitInactive], COUNT(*) OVER () AS [Total]
+    FROM c LEFT JOIN [dbo].[tblCurrency] y ON y.[strCurrency] = c.[strCurrency]
+    ORDER BY c.[strCustName]
+    OFFSET (CASE WHEN ISNULL(@PageNum, 1) < 1 THEN 0 ELSE @PageNum - 1 END) * ISNULL(NULLIF(@PageSize, 0), 12) ROWS FETCH NEXT ISNULL(NULLIF(@PageSize, 0), 12) ROWS ONLY;
+END
+GO
+
+-- The vendors the vendor picker lists: the same page, total, filters and text balances as
+-- SPGetCustomers, with bitInventoryVendor after the phone (the revaluation path copies the first 16
+-- columns by position). @dteRevaluationDate, when given, gives the balances as at that day.
+CREATE PROCEDURE [dbo].[SPGetVendorsPickerlistByRevaluationDate]
+    @IsActive bit = 0,
+    @IsInvoice bit = 0,
+    @HomeCurrencyCode nvarchar(20) = NULL,
+    @SQCurrency nvarchar(20) = NULL,
+    @SQUserName nvarchar(50) = NULL,
+    @Option int = 1,
+    @IsForeignCurrencyRevaluation bit = 0,
+    @lstGridAccount nvarchar(max) = NULL,
+    @dteRevaluationDate datetime = NULL,
+    @SQSearchText nvarchar(500) = NULL,
+    @PageSize int = 12,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @Reval bit = ISNULL(@IsForeignCurrencyRevaluation, 0);
+    DECLARE @HomeSymbol nvarchar(10) = ISNULL((SELECT TOP 1 [strCurrSymbol] FROM [dbo].[tblCurrency] WHERE [strCurrency] = @HomeCurrencyCode), '');
+    WITH v AS (
+        SELECT k.[strVendName], k.[strVendDesc], k.[strCity], k.[strPhone], ISNULL(k.[bitInventoryVendor], 0) AS [bitInventoryVendor],
+            k.[strField1], k.[strField2], k.[strField3], k.[strField4], k.[strField5], k.[strField6],
+            ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) AS [strCurrency],
+            CASE WHEN @dteRevaluationDate IS NOT NULL THEN ISNULL((SELECT SUM(d.[decAmount]) FROM [dbo].[tblVendTrans] t INNER JOIN [dbo].[tblVendTransDT] d ON d.[lngVendTrID] = t.[lngVendTrID]
+                    WHERE t.[strVendName] = k.[strVendName] AND d.[dteJournalDate] <= @dteRevaluationDate AND ISNULL(d.[bitReversed], 0) = 0), 0) ELSE ISNULL(k.[decBalDue], 0) END AS [decBal],
+            CASE WHEN @dteRevaluationDate IS NOT NULL THEN ISNULL((SELECT SUM(d.[decAmountF]) FROM [dbo].[tblVendTrans] t INNER JOIN [dbo].[tblVendTransDT] d ON d.[lngVendTrID] = t.[lngVendTrID]
+                    WHERE t.[strVendName] = k.[strVendName] AND d.[dteJournalDate] <= @dteRevaluationDate AND ISNULL(d.[bitReversed], 0) = 0), 0) ELSE ISNULL(k.[decBalDueF], 0) END AS [decBalF],
+            ISNULL(k.[bitInactive], 0) AS [bitInactive]
+        FROM [dbo].[tblVendors] k
+        WHERE (ISNULL(@IsActive, 0) = 1 OR ISNULL(k.[bitInactive], 0) = 0)
+          AND (ISNULL(@SQCurrency, '') = '' OR ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) = @SQCurrency)
+          AND (@SQUserName IS NULL OR NOT EXISTS (SELECT 1 FROM [dbo].[tblVendorCatSec] s WHERE s.[strVendCategory] = k.[strVendCategory])
+               OR EXISTS (SELECT 1 FROM [dbo].[tblVendorCatSec] s WHERE s.[strVendCategory] = k.[strVendCategory] AND s.[strUserName] = @SQUserName))
+          AND (@Reval = 1 OR ISNULL(@Option, 1) = 1 OR (@Option = 2 AND ISNULL(k.[decOpenOrders], 0) <> 0) OR (@Option = 3 AND ISNULL(k.[decBalDue], 0) <> 0))
+          AND (@Reval = 0 OR (ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) <> @HomeCurrencyCode
+               AND k.[strVendName] NOT IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](ISNULL(@lstGridAccount, ''), ','))))
+          AND (ISNULL(@SQSearchText, '') = '' OR k.[strVendName] LIKE '%' + @SQSearchText + '%' OR k.[strVendDesc] LIKE '%' + @SQSearchText + '%' OR k.[strCity] LIKE '%' + @SQSearchText + '%'
+               OR k.[strPhone] LIKE '%' + @SQSearchText + '%' OR k.[strField1] LIKE '%' + @SQSearchText + '%' OR k.[strField2] LIKE '%' + @SQSearchText + '%' OR k.[strField3] LIKE '%' + @SQSearchText + '%'
+               OR k.[strField4] LIKE '%' + @SQSearchText + '%' OR k.[strField5] LIKE '%' + @SQSearchText + '%' OR k.[strField6] LIKE '%' + @SQSearchText + '%')
+    )
+    SELECT v.[strVendName], v.[strVendDesc], v.[strCity], v.[strPhone], CAST(v.[bitInventoryVendor] AS bit) AS [bitInventoryVendor],
+        v.[strField1], v.[strField2], v.[strField3], v.[strField4], v.[strField5], v.[strField6], v.[strCurrency],
+        ISNULL(y.[strCurrSymbol], @HomeSymbol) AS [strCurrSymbol],
+        @HomeSymbol + ' ' + CONVERT(nvarchar(40), CAST(v.[decBal] AS decimal(19,2))) AS [decBalDue],
+        ISNULL(y.[strCurrSymbol], @HomeSymbol) + ' ' + CONVERT(nvarchar(40), CAST(v.[decBalF] AS decimal(19,2))) AS [decBalDueF],
+        CAST(v.[bitInactive] AS bit) AS [bitInactive], COUNT(*) OVER () AS [Total]
+    FROM v LEFT JOIN [dbo].[tblCurrency] y ON y.[strCurrency] = v.[strCurrency]
+    ORDER BY v.[strVendName]
+    OFFSET (CASE WHEN ISNULL(@PageNum, 1) < 1 THEN 0 ELSE @PageNum - 1 END) * ISNULL(NULLIF(@PageSize, 0), 12) ROWS FETCH NEXT ISNULL(NULLIF(@PageSize, 0), 12) ROWS ONLY;
+END
+GO
+
+-- The vendor picker's list with the vendors' current balances.
+CREATE PROCEDURE [dbo].[SPGetVendorsPickerlist]
+    @IsActive bit = 0,
+    @IsInvoice bit = 0,
+    @HomeCurrencyCode nvarchar(20) = NULL,
+    @SQCurrency nvarchar(20) = NULL,
+    @SQUserName nvarchar(50) = NULL,
+    @Option int = 1,
+    @SQSearchText nvarchar(500) = NULL,
+    @PageSize int = 12,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPGetVendorsPickerlistByRevaluationDate] @IsActive = @IsActive, @IsInvoice = @IsInvoice, @HomeCurrencyCode = @HomeCurrencyCode, @SQCurrency = @SQCurrency,
+        @SQUserName = @SQUserName, @Option = @Option, @SQSearchText = @SQSearchText, @PageSize = @PageSize, @PageNum = @PageNum;
+END
+GO
+
+-- The vendor picker in currency revaluation: the foreign vendors not yet in @lstGridAccount, with
+-- their balances as at @dteRevaluationDate when one is given.
+CREATE PROCEDURE [dbo].[SPGetVendorsPickerForeignCurrencyRevaluationlist]
+    @IsActive bit = 0,
+    @IsInvoice bit = 0,
+    @HomeCurrencyCode nvarchar(20) = NULL,
+    @SQCurrency nvarchar(20) = NULL,
+    @SQUserName nvarchar(50) = NULL,
+    @Option int = 1,
+    @IsForeignCurrencyRevaluation bit = 1,
+    @lstGridAccount nvarchar(max) = NULL,
+    @dteRevaluationDate datetime = NULL,
+    @SQSearchText nvarchar(500) = NULL,
+    @PageSize int = 12,
+    @PageNum int = 1
+AS
+BEGIN
+    SET NOCOUNT ON;
+    EXEC [dbo].[SPGetVendorsPickerlistByRevaluationDate] @IsActive = @IsActive, @IsInvoice = @IsInvoice, @HomeCurrencyCode = @HomeCurrencyCode, @SQCurrency = @SQCurrency,
+        @SQUserName = @SQUserName, @Option = @Option, @IsForeignCurrencyRevaluation = 1, @lstGridAccount = @lstGridAccount, @dteRevaluationDate = @dteRevaluationDate,
+        @SQSearchText = @SQSearchText, @PageSize = @PageSize, @PageNum = @PageNum;
+END
+GO
+
+-- The active employees for the employee picker, under the captions it reads ("Employee Number",
+-- "Employee Name"), those matching @SQstrSearchText when one is given.
+CREATE PROCEDURE [dbo].[SPGetEmployees]
+    @SQstrSearchText nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strEmpNumber] AS [Employee Number], [strEmpName] AS [Employee Name], [strSurname] AS [Surname], [strTagNo] AS [Tag No], [strTelNo] AS [Tel No], [strEmail] AS [Email]
+    FROM [dbo].[tblEmployees]
+    WHERE ISNULL([bitInactive], 0) = 0
+      AND (ISNULL(@SQstrSearchText, '') = '' OR [strEmpNumber] LIKE '%' + @SQstrSearchText + '%' OR [strEmpName] LIKE '%' + @SQstrSearchText + '%' OR [strSurname] LIKE '%' + @SQstrSearchText + '%'
+           OR [strTagNo] LIKE '%' + @SQstrSearchText + '%' OR [strTelNo] LIKE '%' + @SQstrSearchText + '%' OR [strEmail] LIKE '%' + @SQstrSearchText + '%')
+    ORDER BY [strEmpNumber];
+END
+GO
+
+-- ===================== Sales documents: split payments, exchange rates, back orders, fiscal device and EFT records (001 frmSales, frmReceipts, frmSplitPayments, frmSalesDocInfo) =====================
+-- The sales order lines as the sales screens join them (the order lines of every order).
+CREATE FUNCTION [dbo].[fnBaseTblOrderDocDT] ()
+RETURNS TABLE
+AS
+RETURN
+    SELECT * FROM [dbo].[tblOrderDocDT]
+GO
+
+-- The tenders a document was split over, as frmSplitPayments shows them.
+CREATE PROCEDURE [dbo].[GetInvoiceDocSplitPmt]
+    @DocumentNo nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [strPaymentTypeName] AS [PaymentTypeName], ISNULL([decTotal], 0) AS [Total], ISNULL([decTotalF], 0) AS [TotalF], ISNULL([strReference], '') AS [Reference],
+        CAST(ISNULL([bitIsForeign], 0) AS bit) AS [IsForeign], ISNULL([decExchange], 0) AS [Exchange]
+    FROM [dbo].[tblInvoiceDocSplitPmt]
+    WHERE [strInvDocID] = @DocumentNo;
+END
+GO
+
+-- The currency's exchange rate on the document date: the latest rate set on or before it, 0 when
+-- none is set.
+CREATE PROCEDURE [dbo].[GetExchangeRateSales]
+    @Currency nvarchar(100),
+    @DocumentDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT ISNULL((SELECT TOP 1 [decRate] FROM [dbo].[tblCurrencyExc] WHERE [strCurrency] = @Currency AND [dteDate] <= @DocumentDate ORDER BY [dteDate] DESC), 0) AS [decRate];
+END
+GO
+
+-- What is still outstanding on the sales orders the invoice was made from (the back orders its
+-- print shows): the open order lines with quantity remaining.
+CREATE PROCEDURE [dbo].[GetSalesInvoiceBackOrders]
+    @DocNumber nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT o.[strOrdDocID] AS [strOrdDocId], o.[dteJournalDate], o.[bitEmailed], o.[bitPrinted], o.[bitCleared], d.[bitDelCost], o.[bitIsLayby], o.[strCustName], o.[strCurrency],
+        d.[strPartNumber], d.[strPartDesc], d.[intLineNo], d.[intType], d.[strUnit], d.[decQty], d.[decStockQty], d.[decQtyRemaining], d.[decStockQtyRemain], d.[decEaIncTaxF],
+        d.[decBuyoutCost], d.[decItemWeight], d.[decLineDiscAmt], d.[decLineDiscAmtF], d.[decLineDiscPerc], d.[decLineTaxAmt], d.[decLineTaxAmtF], d.[decLineTotExc], d.[decLineTotExcF],
+        d.[decLineTotInc], d.[decPriceEaExc], d.[decPriceEaExcF], d.[decPriceEaInc], d.[decTotIncTaxF], d.[decVolumetricWeight]
+    FROM [dbo].[tblOrderDoc] o
+    INNER JOIN [dbo].[tblOrderDocDT] d ON d.[strOrdDocID] = o.[strOrdDocID]
+    WHERE ISNULL(o.[bitCleared], 0) = 0 AND ISNULL(d.[decQtyRemaining], 0) <> 0
+      AND (o.[strInvDocID] = @DocNumber
+           OR o.[strOrdDocID] IN (SELECT i.[strOrdDocID] FROM [dbo].[tblInvoiceDoc] i WHERE i.[strInvDocID] = @DocNumber)
+           OR o.[strOrdDocID] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable]((SELECT i.[strOrdDocID] FROM [dbo].[tblInvoiceDoc] i WHERE i.[strInvDocID] = @DocNumber), ',')))
+    ORDER BY o.[strOrdDocID], d.[intLineNo];
+END
+GO
+
+-- The card-terminal (EFT) records of a document, for the printed slip.
+CREATE PROCEDURE [dbo].[GetFEFTResponseDetails]
+    @DocNumber nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT * FROM [dbo].[tblEFTDetails] WHERE [strInvoiceDocID] = @DocNumber ORDER BY [lngID];
+END
+GO
+
+-- The signing records of the electronic signature devices (Zambia ESD, Kenya eTIMS, Uganda EFRIS):
+-- what the device was sent and answered for each document, with the fields the printed documents
+-- show.
+CREATE TABLE [dbo].[tblEFDInvoiceDetails] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strInvDocID] nvarchar(100) NULL,
+    [intTransactionType] int NULL,
+    [strRequestData] nvarchar(max) NULL,
+    [strResponseData] nvarchar(max) NULL,
+    [dteCreated] datetime NULL,
+    [TPIN] nvarchar(100) NULL,
+    [ESDTime] nvarchar(100) NULL,
+    [InvoiceCode] nvarchar(100) NULL,
+    [InvoiceNumber] nvarchar(100) NULL,
+    [BuyerName] nvarchar(255) NULL,
+    [BuyerTPIN] nvarchar(100) NULL,
+    [TerminalID] nvarchar(100) NULL,
+    [TotalAmount] decimal(19,4) NULL,
+    [VerificationUrl] nvarchar(max) NULL,
+    [FiscalCode] nvarchar(255) NULL,
+    [TaxLabel] nvarchar(100) NULL,
+    [CategoryName] nvarchar(255) NULL,
+    [Rate] decimal(19,4) NULL,
+    [TaxAmount] decimal(19,4) NULL,
+    [ESDCDate] nvarchar(100) NULL,
+    [ESDCTime] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEFDInvoiceDetailsKenya] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strInvDocID] nvarchar(100) NULL,
+    [intTransactionType] int NULL,
+    [strRequestData] nvarchar(max) NULL,
+    [strResponseData] nvarchar(max) NULL,
+    [QRCode] nvarchar(max) NULL,
+    [InvoiceNum] nvarchar(100) NULL,
+    [dteCreated] datetime NULL,
+    [SalesNumber] nvarchar(100) NULL,
+    [SubtotalAmountVATGA] decimal(19,4) NULL,
+    [SubtotalAmountVATGB] decimal(19,4) NULL,
+    [SubtotalAmountVATGC] decimal(19,4) NULL,
+    [SubtotalAmountVATGD] decimal(19,4) NULL,
+    [SubtotalAmountVATGE] decimal(19,4) NULL,
+    [OptionIsReceiptOpened] nvarchar(50) NULL,
+    [OptionReceiptFormat] nvarchar(50) NULL,
+    [OptionClientReceipt] nvarchar(50) NULL,
+    [OptionPowerDownInReceipt] nvarchar(50) NULL,
+    [DeviceTime] nvarchar(100) NULL,
+    [SystemTime] nvarchar(100) NULL,
+    [CUPin] nvarchar(100) NULL,
+    [SerialNumber] nvarchar(100) NULL,
+    [IPAddress] nvarchar(100) NULL,
+    [Port] nvarchar(20) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblEFRISUganda] (
+    [intID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strInvDocID] nvarchar(100) NULL,
+    [intTransactionType] int NULL,
+    [strQRcodePlan] nvarchar(max) NULL,
+    [strQRcode] nvarchar(max) NULL,
+    [strInvoiceNum] nvarchar(100) NULL,
+    [strAntifakeCode] nvarchar(100) NULL,
+    [strInvoiceId] nvarchar(100) NULL,
+    [dteRowUpdated] datetime NULL,
+    [intPalladiumTransactionType] int NULL,
+    [strCRNumber] nvarchar(100) NULL,
+    [strCNPalladiumInvoiceNo] nvarchar(100) NULL,
+    [strCRReferenceNo] nvarchar(100) NULL,
+    [strCRInvoiceNo] nvarchar(100) NULL,
+    [bitIsCRApproved] bit NULL DEFAULT 0
+)
+GO
+
+-- Keeps what the Zambia signature device was sent and answered for the document.
+CREATE PROCEDURE [dbo].[AddEFDInvoiceDetails]
+    @InvoiceDoc nvarchar(100),
+    @TransactionType int = NULL,
+    @RequestData nvarchar(max) = NULL,
+    @ResponseData nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblEFDInvoiceDetails] ([strInvDocID], [intTransactionType], [strRequestData], [strResponseData], [dteCreated])
+    VALUES (@InvoiceDoc, @TransactionType, @RequestData, @ResponseData, GETDATE());
+END
+GO
+
+-- Keeps what Kenya's tax system was sent and answered for the document, with its QR code and
+-- control-unit invoice number.
+CREATE PROCEDURE [dbo].[AddEFDInvoiceDetailsForKenya]
+    @InvoiceDoc nvarchar(100),
+    @TransactionType int = NULL,
+    @RequestData nvarchar(max) = NULL,
+    @ResponseData nvarchar(max) = NULL,
+    @QRCode nvarchar(max) = NULL,
+    @InvoiceNum nvarchar(100) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblEFDInvoiceDetailsKenya] ([strInvDocID], [intTransactionType], [strRequestData], [strResponseData], [QRCode], [InvoiceNum], [dteCreated])
+    VALUES (@InvoiceDoc, @TransactionType, @RequestData, @ResponseData, @QRCode, @InvoiceNum, GETDATE());
+END
+GO
+
+-- The Zambia signing of a document, as the printed document shows it (the QR code is made by the
+-- program from VerificationUrlPlain).
+CREATE PROCEDURE [dbo].[GetEFDSigninvoiceResponseDetailsForAR]
+    @SQDocNumber nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [TPIN], [ESDTime], [InvoiceCode], [InvoiceNumber], [BuyerName], [BuyerTPIN], [TerminalID], [TotalAmount], [VerificationUrl], [FiscalCode], [TaxLabel], [CategoryName],
+        [Rate], [TaxAmount], [ESDCDate], [ESDCTime], CAST(NULL AS varbinary(max)) AS [QRCode], [VerificationUrl] AS [VerificationUrlPlain]
+    FROM [dbo].[tblEFDInvoiceDetails]
+    WHERE [strInvDocID] = @SQDocNumber
+    ORDER BY [lngID] DESC;
+END
+GO
+
+-- The Kenya signing of a document (the QR image is made by the program from QRcodePlan).
+CREATE PROCEDURE [dbo].[GetEFDKenyaSigninvoiceResponseDetailsForAR]
+    @SQDocNumber nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [InvoiceNum], [QRCode] AS [QRcodePlan], [OptionIsReceiptOpened], [SalesNumber], [SubtotalAmountVATGA], [SubtotalAmountVATGB], [SubtotalAmountVATGC], [SubtotalAmountVATGD],
+        [SubtotalAmountVATGE], [OptionReceiptFormat], [OptionClientReceipt], [OptionPowerDownInReceipt], [DeviceTime], [SystemTime], [CUPin], [SerialNumber], [IPAddress], [Port],
+        CAST(NULL AS varbinary(max)) AS [QRCode]
+    FROM [dbo].[tblEFDInvoiceDetailsKenya]
+    WHERE [strInvDocID] = @SQDocNumber
+    ORDER BY [lngID] DESC;
+END
+GO
+
+-- The Uganda EFRIS signing of a document.
+CREATE PROCEDURE [dbo].[GetEFDUgandaSigninvoiceResponseDetailsForAR]
+    @DocNumber nvarchar(100)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT * FROM [dbo].[tblEFRISUganda] WHERE [strInvDocID] = @DocNumber ORDER BY [intID] DESC;
+END
+GO
+
+-- ===================== Customer and vendor transaction reports (001 frmRptCustTrans, frmRptVendorTrans) =====================
+-- Per customer (the comma list @SQCustomers, or all with @SQAllCustomers): a "Balance Forward" row
+-- on @SQDateFrom with the balance before it, then each posting of the period (the document's own
+-- amount and each receipt, credit or journal allocated to it, from tblCustTransDT) with the running
+-- balance. Debits are positive amounts, credits negative ones shown positive. @SQForeignAmounts
+-- gives the amounts in the customer's currency; with multi-currency the rows carry the currency
+-- (the report groups by it), else an empty one. @SQTransType 0 keeps every kind; zero receipts show
+-- only with @SQZeroReceipt, receipts to sales orders only with @SQReceiptToSO.
+CREATE PROCEDURE [dbo].[SPRptCustomerTransactions]
+    @SQCustomers nvarchar(max) = NULL,
+    @SQDateFrom datetime,
+    @SQDateTo datetime,
+    @SQTransType int = 0,
+    @SQZeroReceipt bit = 0,
+    @SQForeignAmounts bit = 0,
+    @SQReceiptToSO bit = 0,
+    @SQMultiCurrencyEnabled bit = 0,
+    @SQAllCustomers bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @From datetime = CAST(@SQDateFrom AS date), @To datetime = DATEADD(day, 1, CAST(@SQDateTo AS date));
+    WITH k AS (
+        SELECT c.[strCustName], ISNULL(NULLIF(c.[strCurrency], ''), (SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE [bitHome] = 1)) AS [strCurrency]
+        FROM [dbo].[tblCustomers] c
+        WHERE ISNULL(@SQAllCustomers, 0) = 1 OR c.[strCustName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](ISNULL(@SQCustomers, ''), ','))
+    ), p AS (
+        SELECT t.[strCustName], d.[lngID], d.[dteJournalDate], ISNULL(d.[intTransType], t.[intTransType]) AS [intTransType],
+            CASE WHEN ISNULL(@SQForeignAmounts, 0) = 1 THEN ISNULL(d.[decAmountF], 0) ELSE ISNULL(d.[decAmount], 0) END AS [decAmount],
+            CASE WHEN d.[lngCustPayID] IS NOT NULL THEN ISNULL(r.[strSource], t.[strInvDocID]) ELSE ISNULL(t.[strInvDocID], t.[strOrdDocID]) END AS [strDocument],
+            CASE WHEN d.[lngCustPayID] IS NOT NULL THEN ISNULL(r.[strComment], t.[strInvDocID]) ELSE t.[strInvDepNumber] END AS [strReference],
+            d.[lngCustPayID], t.[strInvDocID], t.[strOrdDocID]
+        FROM [dbo].[tblCustTrans] t
+        INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+        LEFT JOIN [dbo].[tblCustPay] r ON r.[lngCustPayID] = d.[lngCustPayID]
+        WHERE ISNULL(d.[bitReversed], 0) = 0 AND t.[strCustName] IN (SELECT [strCustName] FROM k)
+    ), x AS (
+        SELECT k.[strCustName], 0 AS [intOrder], CAST(0 AS bigint) AS [lngID], @From AS [dteDate], CAST(NULL AS nvarchar(100)) AS [strDocument], CAST('' AS nvarchar(255)) AS [strReference],
+            'Balance Forward' AS [strTransaction], CAST(ISNULL((SELECT SUM(p.[decAmount]) FROM p WHERE p.[strCustName] = k.[strCustName] AND p.[dteJournalDate] < @From), 0) AS decimal(19,4)) AS [decAmount], 1 AS [bitForward]
+        FROM k
+        UNION ALL
+        SELECT p.[strCustName], 1, p.[lngID], p.[dteJournalDate], p.[strDocument], p.[strReference],
+            CASE p.[intTransType] WHEN 1 THEN 'Invoice' WHEN 2 THEN 'Receipt' WHEN 3 THEN 'Prepayment' WHEN 4 THEN 'Credit Note' WHEN 5 THEN 'Reversal' ELSE 'Journal' END,
+            p.[decAmount], 0
+        FROM p
+        WHERE p.[dteJournalDate] >= @From AND p.[dteJournalDate] < @To
+          AND (ISNULL(@SQTransType, 0) = 0 OR p.[intTransType] = @SQTransType)
+          AND (ISNULL(@SQZeroReceipt, 0) = 1 OR p.[lngCustPayID] IS NULL OR p.[decAmount] <> 0)
+          AND (ISNULL(@SQReceiptToSO, 0) = 1 OR p.[lngCustPayID] IS NULL OR p.[strInvDocID] IS NOT NULL OR p.[strOrdDocID] IS NULL)
+    )
+    SELECT CASE WHEN ISNULL(@SQMultiCurrencyEnabled, 0) = 1 THEN k.[strCurrency] ELSE '' END AS [Currency], x.[strCustName] AS [Customername], x.[dteDate] AS [Date],
+        x.[strDocument] AS [Document], x.[strReference] AS [Reference], x.[strTransaction] AS [Transaction],
+        CASE WHEN x.[bitForward] = 0 AND x.[decAmount] > 0 THEN x.[decAmount] END AS [Debit],
+        CASE WHEN x.[bitForward] = 0 AND x.[decAmount] < 0 THEN -x.[decAmount] END AS [Credit],
+        CAST(SUM(x.[decAmount]) OVER (PARTITION BY x.[strCustName] ORDER BY x.[intOrder], x.[dteDate], x.[lngID] ROWS UNBOUNDED PRECEDING) AS decimal(19,4)) AS [Balance]
+    FROM x INNER JOIN k ON k.[strCustName] = x.[strCustName]
+    ORDER BY [Currency], x.[strCustName], x.[intOrder], x.[dteDate], x.[lngID];
+END
+GO
+
+-- The same for vendors (tblVendTrans / tblVendTransDT, payments from tblVendPay): credits are what
+-- the company owes (purchases), debits what it paid.
+CREATE PROCEDURE [dbo].[SPRptVendorTransactions]
+    @SQVendors nvarchar(max) = NULL,
+    @SQDateFrom datetime,
+    @SQDateTo datetime,
+    @SQTransType int = 0,
+    @SQForeignAmounts bit = 0,
+    @SQMultiCurrencyEnabled bit = 0,
+    @SQAllVendors bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @From datetime = CAST(@SQDateFrom AS date), @To datetime = DATEADD(day, 1, CAST(@SQDateTo AS date));
+    WITH k AS (
+        SELECT v.[strVendName], ISNULL(NULLIF(v.[strCurrency], ''), (SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE [bitHome] = 1)) AS [strCurrency]
+        FROM [dbo].[tblVendors] v
+        WHERE ISNULL(@SQAllVendors, 0) = 1 OR v.[strVendName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](ISNULL(@SQVendors, ''), ','))
+    ), p AS (
+        SELECT t.[strVendName], d.[lngID], d.[dteJournalDate], ISNULL(d.[intTransType], t.[intTransType]) AS [intTransType],
+            CASE WHEN ISNULL(@SQForeignAmounts, 0) = 1 THEN ISNULL(d.[decAmountF], 0) ELSE ISNULL(d.[decAmount], 0) END AS [decAmount],
+            CASE WHEN d.[lngVendPayID] IS NOT NULL THEN ISNULL(r.[strSource], t.[strInvPDocID]) ELSE ISNULL(t.[strInvPDocID], t.[strPoNumber]) END AS [strDocument],
+            CASE WHEN d.[lngVendPayID] IS NOT NULL THEN ISNULL(r.[strReference], t.[strInvPDocID]) ELSE t.[strInvDepNumber] END AS [strReference]
+        FROM [dbo].[tblVendTrans] t
+        INNER JOIN [dbo].[tblVendTransDT] d ON d.[lngVendTrID] = t.[lngVendTrID]
+        LEFT JOIN [dbo].[tblVendPay] r ON r.[lngVendPayID] = d.[lngVendPayID]
+        WHERE ISNULL(d.[bitReversed], 0) = 0 AND t.[strVendName] IN (SELECT [strVendName] FROM k)
+    ), x AS (
+        SELECT k.[strVendName], 0 AS [intOrder], CAST(0 AS bigint) AS [lngID], @From AS [dteDate], CAST(NULL AS nvarchar(100)) AS [strDocument], CAST('' AS nvarchar(255)) AS [strReference],
+            'Balance Forward' AS [strTransaction], CAST(ISNULL((SELECT SUM(p.[decAmount]) FROM p WHERE p.[strVendName] = k.[strVendName] AND p.[dteJournalDate] < @From), 0) AS decimal(19,4)) AS [decAmount], 1 AS [bitForward]
+        FROM k
+        UNION ALL
+        SELECT p.[strVendName], 1, p.[lngID], p.[dteJournalDate], p.[strDocument], p.[strReference],
+            CASE p.[intTransType] WHEN 1 THEN 'Invoice' WHEN 2 THEN 'Payment' WHEN 3 THEN 'Prepayment' WHEN 4 THEN 'Credit' ELSE 'Journal' END,
+            p.[decAmount], 0
+        FROM p
+        WHERE p.[dteJournalDate] >= @From AND p.[dteJournalDate] < @To AND (ISNULL(@SQTransType, 0) = 0 OR p.[intTransType] = @SQTransType)
+    )
+    SELECT CASE WHEN ISNULL(@SQMultiCurrencyEnabled, 0) = 1 THEN k.[strCurrency] ELSE '' END AS [Currency], x.[strVendName] AS [Customername], x.[dteDate] AS [Date],
+        x.[strDocument] AS [Document], x.[strReference] AS [Reference], x.[strTransaction] AS [Transaction],
+        CASE WHEN x.[bitForward] = 0 AND x.[decAmount] < 0 THEN -x.[decAmount] END AS [Debit],
+        CASE WHEN x.[bitForward] = 0 AND x.[decAmount] > 0 THEN x.[decAmount] END AS [Credit],
+        CAST(SUM(x.[decAmount]) OVER (PARTITION BY x.[strVendName] ORDER BY x.[intOrder], x.[dteDate], x.[lngID] ROWS UNBOUNDED PRECEDING) AS decimal(19,4)) AS [Balance]
+    FROM x INNER JOIN k ON k.[strVendName] = x.[strVendName]
+    ORDER BY [Currency], x.[strVendName], x.[intOrder], x.[dteDate], x.[lngID];
+END
+GO
+
+-- Company bulletins (CompanyBulletinsEntity), the users each is addressed to with whether they
+-- have read it, and which users have read the CRM activity notifications.
+CREATE TABLE [dbo].[tblCompanyBulletins] (
+    [BulletinId] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [BulletinDate] datetime NULL,
+    [BulletinNote] nvarchar(max) NULL,
+    [OwnerName] nvarchar(255) NULL,
+    [CRMGroup] nvarchar(100) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [CreatedUser] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedUser] nvarchar(255) NULL,
+    [UpdatedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCompanyBulletinUsers] (
+    [BulletinId] bigint NOT NULL,
+    [UserName] nvarchar(255) NOT NULL,
+    [IsRead] bit NULL DEFAULT 0,
+    [ReadDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblCRMActivityNotifications] (
+    [ActivityID] bigint NOT NULL,
+    [UserName] nvarchar(255) NOT NULL,
+    [NotificationsType] nvarchar(100) NULL,
+    [IsRead] bit NULL DEFAULT 0,
+    [ReadDate] datetime NULL
+)
+GO
+
+-- ===================== Bank manager batches and statement previews (001 ucBankManager, ucBankManagerStatementPreview; 010 BMSetup_Select) =====================
+-- Saves the batch header (insert or update by document number).
+CREATE PROCEDURE [dbo].[prManageBankManagerBatch]
+    @strBMDocIDH nvarchar(100),
+    @intGLNumberH nvarchar(50) = NULL,
+    @dteDateH datetime = NULL,
+    @dteSystemDateH datetime = NULL,
+    @strUserNameH nvarchar(255) = NULL,
+    @strCommentH nvarchar(max) = NULL,
+    @intUpdateBankH int = NULL,
+    @strCurrencyH nvarchar(100) = NULL,
+    @decExchangeH decimal(19,4) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF EXISTS (SELECT 1 FROM [dbo].[tblBankManagerBatch] WHERE [strBMDocID] = @strBMDocIDH)
+        UPDATE [dbo].[tblBankManagerBatch] SET [intGLNumber] = @intGLNumberH, [strCurrency] = @strCurrencyH, [dteDate] = @dteDateH, [strComment] = @strCommentH, [decExchange] = @decExchangeH
+        WHERE [strBMDocID] = @strBMDocIDH;
+    ELSE
+        INSERT INTO [dbo].[tblBankManagerBatch] ([strBMDocID], [intGLNumber], [strCurrency], [dteDate], [strComment], [decExchange])
+        VALUES (@strBMDocIDH, @intGLNumberH, @strCurrencyH, @dteDateH, @strCommentH, @decExchangeH);
+END
+GO
+
+-- Saves one batch line (insert or update by document number and line).
+CREATE PROCEDURE [dbo].[prManageBankManagerBatchDT]
+    @strBMDocID nvarchar(100),
+    @intLineNo int,
+    @lngJourID bigint = NULL,
+    @strUserName nvarchar(255) = NULL,
+    @dteJournalDate datetime = NULL,
+    @strDocumentType nvarchar(100) = NULL,
+    @strAccountType nvarchar(100) = NULL,
+    @strCuVeGeInID nvarchar(255) = NULL,
+    @intDept int = 0,
+    @strLineComment nvarchar(max) = NULL,
+    @strLineReference nvarchar(255) = NULL,
+    @lngGroupId bigint = 0,
+    @strSource nvarchar(100) = NULL,
+    @decDebits decimal(19,4) = 0,
+    @decCredits decimal(19,4) = 0,
+    @decDebitsF decimal(19,4) = 0,
+    @decCreditsF decimal(19,4) = 0,
+    @decLineTotExcF decimal(19,4) = 0,
+    @decLineTaxAmtF decimal(19,4) = 0,
+    @decLineTotIncF decimal(19,4) = 0,
+    @imgTaxObj varbinary(max) = NULL,
+    @decLineTotExc decimal(19,4) = 0,
+    @decLineTaxAmt decimal(19,4) = 0,
+    @decLineTotInc decimal(19,4) = 0,
+    @strTaxCode nvarchar(100) = NULL,
+    @strCurrency nvarchar(100) = NULL,
+    @decExchange decimal(19,4) = NULL,
+    @bitIsForeign bit = 0,
+    @bitPosted bit = 0,
+    @bitIsWHT bit = 0,
+    @decLineWHTTaxCode nvarchar(100) = NULL,
+    @decLineWHTPerc decimal(19,4) = 0,
+    @decLineWHTAmt decimal(19,4) = 0,
+    @decLineWHTAmtF decimal(19,4) = 0,
+    @bitIsWHTManualAmt bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DELETE FROM [dbo].[tblBankManagerBatchDT] WHERE [strBMDocID] = @strBMDocID AND [intLineNo] = @intLineNo;
+    INSERT INTO [dbo].[tblBankManagerBatchDT] ([lngJourID], [strCuVeGeInID], [intLineNo], [dteJournalDate], [decLineTotInc], [strBMDocID], [strAccountType], [bitIsForeign], [bitPosted],
+        [strDocumentType], [intDept], [strLineComment], [strLineReference], [lngGroupId], [strSource], [decDebits], [decCredits], [decLineTotExc], [decLineTaxAmt], [strTaxCode], [imgTaxObj],
+        [strCurrency], [decExchange], [decDebitsF], [decCreditsF], [decLineTotExcF], [decLineTaxAmtF], [decLineTotIncF], [bitIsWHT], [decLineWHTTaxCode], [decLineWHTPerc], [decLineWHTAmt],
+        [decLineWHTAmtF], [bitIsWHTManualAmt])
+    VALUES (@lngJourID, @strCuVeGeInID, @intLineNo, @dteJournalDate, @decLineTotInc, @strBMDocID, @strAccountType, @bitIsForeign, @bitPosted,
+        @strDocumentType, @intDept, @strLineComment, @strLineReference, @lngGroupId, @strSource, @decDebits, @decCredits, @decLineTotExc, @decLineTaxAmt, @strTaxCode, @imgTaxObj,
+        @strCurrency, @decExchange, @decDebitsF, @decCreditsF, @decLineTotExcF, @decLineTaxAmtF, @decLineTotIncF, @bitIsWHT, @decLineWHTTaxCode, @decLineWHTPerc, @decLineWHTAmt,
+        @decLineWHTAmtF, @bitIsWHTManualAmt);
+END
+GO
+
+-- The lines of an imported statement, read by position by 010's BMSetup_Select: import number,
+-- user, line id, date, statement description, document type, account type, comment, account (the
+-- customer, vendor or ledger account the account type names), its description, tax code, amount
+-- (as a positive receipt or payment), mapping, group, Yodlee reference, reference.
+CREATE PROCEDURE [dbo].[prBMPreview_Select]
+    @ID bigint
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT i.[lngImportedID], ISNULL(i.[strUserName], '') AS [strUserName], CAST(i.[lngId] AS bigint) AS [lngId], i.[dteDate], i.[strStatementDescription], i.[strDocumentType],
+        i.[strAccountType], i.[strComment],
+        COALESCE(NULLIF(i.[strCustName], ''), NULLIF(i.[strVendName], ''), i.[intGLNumber]) AS [strAccountName],
+        COALESCE(c.[strCustDesc], v.[strVendDesc], a.[strDesc]) AS [strAccountDescription],
+        i.[strTaxCode], CAST(ABS(ISNULL(i.[decAmount], 0)) AS decimal(19,4)) AS [decAmount], ISNULL(i.[strMappingName], '') AS [strMappingName],
+        CAST(ISNULL(i.[lngGroupId], 0) AS bigint) AS [lngGroupId], ISNULL(i.[YodleeReference], '') AS [YodleeReference], ISNULL(i.[strReference], '') AS [strReference]
+    FROM [dbo].[tblBankManagerImports] i
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+    LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = i.[strVendName]
+    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = i.[intGLNumber]
+    WHERE i.[lngImportedID] = @ID
+    ORDER BY i.[dteDate], i.[lngId];
+END
+GO
+
+-- ===================== Inventory browser: stock ageing (001 frmBrowserInv) =====================
+-- The item's stock on hand at @SQAsAt per location the user may see (a location with no rows in
+-- tblInvLocSec is open to all), aged by when it came in: what is on hand is taken from the newest
+-- receipts first, and each part is put in the bucket of its receipt's age (up to 30 days, 31 to 60,
+-- 61 to 90, over 90), quantity and value at the receipt's cost.
+CREATE PROCEDURE [dbo].[prGetInvAged]
+    @SQstrPartNumber nvarchar(100),
+    @SQAsAt datetime,
+    @SQUserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    WITH m AS (
+        SELECT d.[strLocName], t.[dteJournalDate], ISNULL(d.[decQtyIn], 0) AS [decQtyIn], ISNULL(d.[decQtyOut], 0) AS [decQtyOut], ISNULL(d.[decValueIn], 0) AS [decValueIn],
+            ISNULL(d.[decValueOut], 0) AS [decValueOut], d.[lngInvTrackID], d.[intLineNo]
+        FROM [dbo].[tblInvTrackingDT] d
+        INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+        WHERE d.[strPartNumber] = @SQstrPartNumber AND t.[dteJournalDate] <= @SQAsAt
+          AND (NOT EXISTS (SELECT 1 FROM [dbo].[tblInvLocSec] s WHERE s.[strLocName] = d.[strLocName])
+               OR EXISTS (SELECT 1 FROM [dbo].[tblInvLocSec] s WHERE s.[strLocName] = d.[strLocName] AND s.[strUserName] = @SQUserName))
+    ), h AS (
+        SELECT [strLocName], SUM([decQtyIn] - [decQtyOut]) AS [decOnHand], SUM([decValueIn] - [decValueOut]) AS [decValue] FROM m GROUP BY [strLocName]
+    ), r AS (
+        SELECT m.[strLocName], DATEDIFF(day, m.[dteJournalDate], @SQAsAt) AS [intAge], m.[decQtyIn], m.[decValueIn], h.[decOnHand],
+            SUM(m.[decQtyIn]) OVER (PARTITION BY m.[strLocName] ORDER BY m.[dteJournalDate] DESC, m.[lngInvTrackID] DESC, m.[intLineNo] DESC ROWS UNBOUNDED PRECEDING) AS [decCum]
+        FROM m INNER JOIN h ON h.[strLocName] = m.[strLocName]
+        WHERE m.[decQtyIn] > 0
+    ), a AS (
+        SELECT [strLocName], [intAge],
+            CASE WHEN [decOnHand] - ([decCum] - [decQtyIn]) <= 0 THEN 0 WHEN [decOnHand] - ([decCum] - [decQtyIn]) >= [decQtyIn] THEN [decQtyIn] ELSE [decOnHand] - ([decCum] - [decQtyIn]) END AS [decQty],
+            [decValueIn] / [decQtyIn] AS [decUnit]
+        FROM r
+    )
+    SELECT h.[strLocName] AS [Location],
+        CAST(h.[decOnHand] AS decimal(19,4)) AS [Total Qty], CAST(h.[decValue] AS decimal(19,4)) AS [Total Value],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] <= 30 THEN a.[decQty] END), 0) AS decimal(19,4)) AS [Current Qty],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] <= 30 THEN a.[decQty] * a.[decUnit] END), 0) AS decimal(19,4)) AS [Current Value],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] BETWEEN 31 AND 60 THEN a.[decQty] END), 0) AS decimal(19,4)) AS [31 to 60 Qty],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] BETWEEN 31 AND 60 THEN a.[decQty] * a.[decUnit] END), 0) AS decimal(19,4)) AS [31 to 60 Value],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] BETWEEN 61 AND 90 THEN a.[decQty] END), 0) AS decimal(19,4)) AS [61 to 90 Qty],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] BETWEEN 61 AND 90 THEN a.[decQty] * a.[decUnit] END), 0) AS decimal(19,4)) AS [61 to 90 Value],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] > 90 THEN a.[decQty] END), 0) AS decimal(19,4)) AS [90+ Qty],
+        CAST(ISNULL(SUM(CASE WHEN a.[intAge] > 90 THEN a.[decQty] * a.[decUnit] END), 0) AS decimal(19,4)) AS [90+ Value]
+    FROM h LEFT JOIN a ON a.[strLocName] = h.[strLocName]
+    GROUP BY h.[strLocName], h.[decOnHand], h.[decValue]
+    ORDER BY h.[strLocName];
+END
+GO
+
+-- A sales person's details (SalesPersonEntity) and the id its commission scale is kept under
+ALTER TABLE [dbo].[tblSalesPersons] ADD [uID] uniqueidentifier NULL, [strStreet1] nvarchar(100) NULL, [strStreet2] nvarchar(100) NULL, [strCity] nvarchar(100) NULL, [strProvince] nvarchar(100) NULL, [strPostal] nvarchar(50) NULL, [strCountry] nvarchar(100) NULL, [strCountryCode] nvarchar(10) NULL, [strPhone] nvarchar(50) NULL, [strCellPhone] nvarchar(50) NULL, [strFax] nvarchar(50) NULL, [strEmail] nvarchar(255) NULL, [strFacebook] nvarchar(255) NULL, [strSkype] nvarchar(255) NULL, [strLinkedIn] nvarchar(255) NULL, [strNotes] nvarchar(max) NULL, [dteSince] datetime NULL, [dteUpdated] datetime NULL, [bitGrossProfit] bit NULL DEFAULT 0, [bitPaidInvoices] bit NULL DEFAULT 0, [imgPicture] varbinary(max) NULL
+GO
+
+-- The Kenya eTIMS / control unit connection (EFDRegisterConfigKenyaEntity, one row) and the Uganda
+-- EFRIS device settings (UgandaEFRISTransactionHelperEntity, one row).
+ALTER TABLE [dbo].[tblEFDRegisterConfigKenya] ADD [strPassword] nvarchar(255) NULL, [strIPAddress] nvarchar(100) NULL, [intPort] int NULL, [strSerialNumber] nvarchar(100) NULL, [strKenyaBranchId] nvarchar(100) NULL, [strCUPin] nvarchar(100) NULL, [strKenyaBasicAuthKey] nvarchar(255) NULL, [strKenyaInvoicePIN] nvarchar(100) NULL, [strKenyaConnectionURL] nvarchar(255) NULL
+GO
+
+CREATE TABLE [dbo].[tblEFRISRegisterConfigUganda] (
+    [interfaceCode] nvarchar(100) NULL,
+    [selectedInvoiceKind] nvarchar(100) NULL,
+    [invoiceKind] nvarchar(100) NULL,
+    [invoiceRowAllowed] bigint NULL,
+    [ipAddress] nvarchar(100) NULL,
+    [tin] nvarchar(100) NULL,
+    [legalName] nvarchar(255) NULL,
+    [businessName] nvarchar(255) NULL,
+    [emailAddress] nvarchar(255) NULL,
+    [mobilePhone] nvarchar(100) NULL,
+    [linePhone] nvarchar(100) NULL,
+    [branchId] nvarchar(100) NULL,
+    [address] nvarchar(255) NULL,
+    [deviceNo] nvarchar(100) NULL,
+    [placeOfBusiness] nvarchar(255) NULL
+)
+GO
+
+-- ===================== Open sales orders by customer, emailed (001 frmRptEmailPendingSO) =====================
+-- One procedure, the part chosen by @Opt:
+--  1 the open order lines of @SQCustomer (read by position: order, date, required date, order
+--    subtotal, value still open on the line, part, quantity, quantity remaining, description, on hand
+--    as text), as frmRptPendingSO's detail query;
+--  2 the company row for the report header (the logo only with @SQbitDisplayLogo);
+--  4 the customer's open orders summed (order, date, reference, information, total, invoiced,
+--    outstanding);
+--  5 the company's name, address, (country), phones, fax, email, registration and VAT number;
+--  6 the sender address (the company's email); 7 the customer's delivery method (0, print, when no
+--    customer is named); 8 the home currency.
+CREATE PROCEDURE [dbo].[SPCustStatOrders]
+    @Opt int,
+    @SQCustomer nvarchar(255) = NULL,
+    @SQConsolidated int = 0,
+    @SQbitDisplayLogo bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @Opt = 1
+        SELECT o.[strOrdDocID], o.[dteJournalDate], o.[dteRequired], ISNULL(o.[decSubTotal], 0) AS [decSubTotal],
+            CAST(CASE WHEN ISNULL(d.[decQty], 0) = 0 OR d.[decQty] = d.[decQtyRemaining] THEN ISNULL(d.[decLineTotExc], 0) ELSE d.[decLineTotExc] / d.[decQty] * d.[decQtyRemaining] END AS decimal(19,4)) AS [decRemain],
+            d.[strPartNumber], ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[decQtyRemaining], 0) AS [decQtyRemaining], ISNULL(d.[strPartDesc], '') AS [strPartDesc],
+            CONVERT(nvarchar(40), CAST(ISNULL(i.[decSumOnHand], 0) AS decimal(19,4))) AS [decSumOnHand]
+        FROM [dbo].[tblOrderDoc] o
+        INNER JOIN [dbo].[tblOrderDocDT] d ON d.[strOrdDocID] = o.[strOrdDocID]
+        INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+        WHERE o.[intDocType] = 1 AND ISNULL(o.[bitCleared], 0) = 0 AND o.[strCustName] = @SQCustomer
+        ORDER BY o.[dteJournalDate], o.[strOrdDocID], d.[intLineNo];
+    ELSE IF @Opt = 2
+        SELECT [strName], [strStreet1], [strStreet2], [strCity], [strProvince], [strPostal], [strCountry], [strPhone1], [strPhone2], [strFax], [strEmail], [strCK], [strVAT],
+            CASE WHEN ISNULL(@SQbitDisplayLogo, 0) = 1 THEN [imgLogo] END AS [imgLogo]
+        FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 4
+        SELECT o.[strOrdDocID], o.[dteJournalDate], o.[strReference], o.[strAddInfo], CAST(ISNULL(o.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
+            CAST(ISNULL(o.[decTotal], 0) - ISNULL(SUM(CASE WHEN ISNULL(d.[decQty], 0) = 0 THEN 0 ELSE d.[decLineTotInc] / d.[decQty] * d.[decQtyRemaining] END), 0) AS decimal(19,4)) AS [decInvoiced],
+            CAST(ISNULL(SUM(CASE WHEN ISNULL(d.[decQty], 0) = 0 THEN 0 ELSE d.[decLineTotInc] / d.[decQty] * d.[decQtyRemaining] END), 0) AS decimal(19,4)) AS [decOutstanding]
+        FROM [dbo].[tblOrderDoc] o
+        LEFT JOIN [dbo].[tblOrderDocDT] d ON d.[strOrdDocID] = o.[strOrdDocID]
+        WHERE o.[intDocType] = 1 AND ISNULL(o.[bitCleared], 0) = 0 AND o.[strCustName] = @SQCustomer
+        GROUP BY o.[strOrdDocID], o.[dteJournalDate], o.[strReference], o.[strAddInfo], o.[decTotal]
+        ORDER BY o.[dteJournalDate], o.[strOrdDocID];
+    ELSE IF @Opt = 5
+        SELECT TOP 1 ISNULL([strName], ''), ISNULL([strStreet1], ''), ISNULL([strStreet2], ''), ISNULL([strCity], ''), ISNULL([strProvince], ''), ISNULL([strPostal], ''), ISNULL([strCountry], ''),
+            ISNULL([strPhone1], ''), ISNULL([strPhone2], ''), ISNULL([strFax], ''), ISNULL([strEmail], ''), ISNULL([strCK], ''), ISNULL([strVAT], '')
+        FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 6
+        SELECT TOP 1 ISNULL([strEmail], '') FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 7
+        SELECT ISNULL((SELECT TOP 1 [intDelMethod] FROM [dbo].[tblCustomers] WHERE [strCustName] = @SQCustomer), 0);
+    ELSE IF @Opt = 8
+        SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE [bitHome] = 1;
+END
+GO
+
+-- ===================== Statements of sales (001 frmRptCustStatSales) =====================
+-- One procedure, the part chosen by @Opt:
+--  1 the company's name, address, (country), phones, fax, email, registration and VAT number;
+--  2 the customer's row; 3 the company row for the header (the logo only with @SQbitDisplayLogo);
+--  4 the customer's currency;
+--  5 the invoice lines of the customer (with @SQConsolidated 1 also those of the customers under it
+--    as national account) from @SQStart to @SQEnd, read by position: date, document, reference,
+--    item, description, quantity, price each, tax, line total, currency, parent account, customer.
+CREATE PROCEDURE [dbo].[SPCustStatSales]
+    @Opt int,
+    @SQCustName nvarchar(255) = NULL,
+    @SQbitDisplayLogo bit = 0,
+    @SQStart datetime = NULL,
+    @SQEnd datetime = NULL,
+    @SQConsolidated int = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @Opt = 1
+        SELECT TOP 1 ISNULL([strName], ''), ISNULL([strStreet1], ''), ISNULL([strStreet2], ''), ISNULL([strCity], ''), ISNULL([strProvince], ''), ISNULL([strPostal], ''), ISNULL([strCountry], ''),
+            ISNULL([strPhone1], ''), ISNULL([strPhone2], ''), ISNULL([strFax], ''), ISNULL([strEmail], ''), ISNULL([strCK], ''), ISNULL([strVAT], '')
+        FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 2
+        SELECT * FROM [dbo].[tblCustomers] WHERE [strCustName] = @SQCustName;
+    ELSE IF @Opt = 3
+        SELECT [strName], [strStreet1], [strStreet2], [strCity], [strProvince], [strPostal], [strCountry], [strPhone1], [strPhone2], [strFax], [strEmail], [strCK], [strVAT],
+            CASE WHEN ISNULL(@SQbitDisplayLogo, 0) = 1 THEN [imgLogo] END AS [imgLogo]
+        FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 4
+        SELECT ISNULL(NULLIF(c.[strCurrency], ''), (SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE [bitHome] = 1))
+        FROM [dbo].[tblCustomers] c WHERE c.[strCustName] = @SQCustName;
+    ELSE IF @Opt = 5
+        SELECT h.[dteJournalDate], h.[strInvDocID], ISNULL(h.[strReference], ''), ISNULL(d.[strPartNumber], ''), ISNULL(d.[strPartDesc], ''),
+            CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)), CAST(ISNULL(d.[decPriceEaInc], 0) AS decimal(19,4)), CAST(ISNULL(d.[decLineTaxAmt], 0) AS decimal(19,4)),
+            CAST(ISNULL(d.[decLineTotInc], 0) AS decimal(19,4)), ISNULL(h.[strCurrency], ''), ISNULL(NULLIF(c.[strParentCust], ''), c.[strCustName]), ISNULL(c.[strCustDesc], c.[strCustName])
+        FROM [dbo].[tblInvoiceDoc] h
+        INNER JOIN [dbo].[tblInvoiceDocDT] d ON d.[strInvDocID] = h.[strInvDocID]
+        INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = h.[strCustName]
+        WHERE (c.[strCustName] = @SQCustName OR (ISNULL(@SQConsolidated, 0) = 1 AND c.[strParentCust] = @SQCustName))
+          AND h.[dteJournalDate] >= CAST(@SQStart AS date) AND h.[dteJournalDate] < DATEADD(day, 1, CAST(@SQEnd AS date))
+        ORDER BY h.[dteJournalDate], h.[strInvDocID], d.[intLineNo];
+END
+GO
+
+-- The interest invoice an interest billing run made
+ALTER TABLE [dbo].[tblIntBillTracking] ADD [strDocNumber] nvarchar(100) NULL
+GO
+
+-- ===================== Project claim statements (001 frmRptPrjClaimStatements) =====================
+-- One procedure, the part chosen by @Opt:
+--  2 the customer's project claims: each sales order (all, or the open ones with @SQOrders) of the
+--    customer (with @SQConsolidated 1 also of the customers under it as national account), its
+--    project, total, what was invoiced against it, the balance left to claim and the value still open
+--    on its lines; @SQOmit 1 leaves out orders with nothing left, 2 those with less than @SQOmitAmt;
+--  3 the home currency's symbol; 6 the company's name, address, phones, fax, email, registration and
+--    VAT number; 7 the sender address (the company's email); 8 the customer's delivery method (0,
+--    print, when no customer is named); 10 the customer's statement email address.
+CREATE PROCEDURE [dbo].[SPProjClaimStatements]
+    @Opt int,
+    @SQCustName nvarchar(255) = NULL,
+    @SQConsolidated int = 0,
+    @SQDisplayLogo nvarchar(1) = 'N',
+    @SQOmit int = 0,
+    @SQOmitAmt decimal(19,4) = 0,
+    @SQOrders bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @Opt = 2
+        SELECT x.[strCustName], x.[strProjNumber], x.[strDocID], x.[dteJournalDate], x.[strReference], x.[strAddInfo], x.[decTotal], x.[decInvoiced],
+            CAST(x.[decTotal] - x.[decInvoiced] AS decimal(19,4)) AS [decBalance], x.[decOpenOrders]
+        FROM (
+            SELECT o.[strCustName], ISNULL((SELECT TOP 1 p.[strProjNumber] FROM [dbo].[tblOrderDocDTPrj] p WHERE p.[strOrdDocID] = o.[strOrdDocID] ORDER BY p.[intLineNo]), '') AS [strProjNumber],
+                o.[strOrdDocID] AS [strDocID], o.[dteJournalDate], o.[strReference], o.[strAddInfo], CAST(ISNULL(o.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
+                CAST(ISNULL((SELECT SUM(i.[decTotal]) FROM [dbo].[tblInvoiceDoc] i WHERE i.[strOrdDocID] = o.[strOrdDocID]), 0) AS decimal(19,4)) AS [decInvoiced],
+                CAST(ISNULL((SELECT SUM(CASE WHEN ISNULL(d.[decQty], 0) = 0 THEN 0 ELSE d.[decLineTotInc] / d.[decQty] * d.[decQtyRemaining] END) FROM [dbo].[tblOrderDocDT] d WHERE d.[strOrdDocID] = o.[strOrdDocID]), 0) AS decimal(19,4)) AS [decOpenOrders]
+            FROM [dbo].[tblOrderDoc] o
+            INNER JOIN [dbo].[tblCustomers] c ON c.[strCustName] = o.[strCustName]
+            WHERE o.[intDocType] = 1 AND (c.[strCustName] = @SQCustName OR (ISNULL(@SQConsolidated, 0) = 1 AND c.[strParentCust] = @SQCustName))
+              AND (ISNULL(@SQOrders, 0) = 0 OR ISNULL(o.[bitCleared], 0) = 0)
+        ) x
+        WHERE ISNULL(@SQOmit, 0) = 0 OR (@SQOmit = 1 AND x.[decTotal] - x.[decInvoiced] <> 0) OR (@SQOmit = 2 AND x.[decTotal] - x.[decInvoiced] >= ISNULL(@SQOmitAmt, 0))
+        ORDER BY x.[strCustName], x.[dteJournalDate], x.[strDocID];
+    ELSE IF @Opt = 3
+        SELECT TOP 1 ISNULL([strCurrSymbol], '') FROM [dbo].[tblCurrency] WHERE [bitHome] = 1;
+    ELSE IF @Opt = 6
+        SELECT TOP 1 ISNULL([strName], ''), ISNULL([strStreet1], ''), ISNULL([strStreet2], ''), ISNULL([strCity], ''), ISNULL([strProvince], ''), ISNULL([strPostal], ''),
+            ISNULL([strPhone1], ''), ISNULL([strPhone2], ''), ISNULL([strFax], ''), ISNULL([strEmail], ''), ISNULL([strCK], ''), ISNULL([strVAT], '')
+        FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 7
+        SELECT TOP 1 ISNULL([strEmail], '') FROM [dbo].[tblCompany];
+    ELSE IF @Opt = 8
+        SELECT ISNULL((SELECT TOP 1 [intDelMethod] FROM [dbo].[tblCustomers] WHERE [strCustName] = @SQCustName), 0);
+    ELSE IF @Opt = 10
+        SELECT TOP 1 ISNULL(NULLIF([strEmailStat], ''), ISNULL([strEmail], '')) FROM [dbo].[tblCustomers] WHERE [strCustName] = @SQCustName;
+END
+GO
+
+-- ===================== Tables the main program's own SQL names (001 year end, cash book recurring entries, bank manager) =====================
+-- Last year's copy of the cost centers' accounts, filled at year end by
+-- "INSERT INTO tblCenterAcctsLY SELECT intGLNumber, uidCenterId FROM tblCenterAccts".
+CREATE TABLE [dbo].[tblCenterAcctsLY] (
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    CONSTRAINT [PK_tblCenterAcctsLY] PRIMARY KEY ([lngId])
+)
+GO
+
+-- The receipt and payment lines of a recurring cash book entry, in the order frmCashBookBatch
+-- inserts them positionally.
+CREATE TABLE [dbo].[tblJournalEntryDocCBREDT] (
+    [strREName] nvarchar(255) NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [intType] int NULL,
+    [intDept] int NULL,
+    [strLineReference] nvarchar(255) NULL
+)
+GO
+
+-- Custom bank statement layouts: the file type, and which statement column feeds which field.
+CREATE TABLE [dbo].[tblImportLayout] (
+    [LayoutName] nvarchar(255) NOT NULL PRIMARY KEY,
+    [ImportFileType] int NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblImportLayoutMapping] (
+    [LayoutName] nvarchar(255) NOT NULL,
+    [SourceField] nvarchar(255) NULL,
+    [SourceFieldId] int NULL,
+    [DestField] nvarchar(255) NULL,
+    [DestFieldId] int NULL
+)
+GO
+
+-- The field mappings of a layout, in the order of the fields they feed.
+CREATE PROCEDURE [dbo].[GetImportLayoutMappings]
+    @layoutName nvarchar(255)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT [SourceField], [SourceFieldId], [DestField], [DestFieldId] FROM [dbo].[tblImportLayoutMapping] WHERE [LayoutName] = @layoutName ORDER BY [DestFieldId];
+END
+GO
+
+-- The bank feeds set up for the company's bank accounts (BankConfigurationEntity).
+CREATE TABLE [dbo].[tblYodleeBankConfig] (
+    [Id] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [PalladiumBankAccount] nvarchar(50) NULL,
+    [ProviderAccountId] nvarchar(100) NULL,
+    [AccountId] nvarchar(100) NULL,
+    [AccountNumber] nvarchar(100) NULL,
+    [InactiveAccount] bit NULL DEFAULT 0,
+    [IdBank] int NULL,
+    [LastStatementDate] datetime NULL,
+    [FirstImportDate] datetime NULL,
+    [BankName] nvarchar(255) NULL,
+    [IsInactive] bit NULL DEFAULT 0,
+    [CountryISOCode] nvarchar(10) NULL
+)
+GO
+
+-- Statement lines brought in from a bank feed; a line is processed once the bank manager has
+-- posted it.
+CREATE TABLE [dbo].[tblStatementImported] (
+    [Id] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [Reference] nvarchar(255) NULL,
+    [IsProcessed] bit NULL DEFAULT 0
+)
+GO
+
+-- ===================== Purchase and internal requisition limits (001 frmPurchases, frmInvAdjustments, ClPOApprovers) =====================
+-- The monthly limits set for vendors (approver type 0) and employees (type 1); the setup writes
+-- the vendor or employee under strVendorName, the limits list reads strVendorEmpName.
+CREATE VIEW [dbo].[vw_PO_Vendor_Monthly]
+AS
+    SELECT ISNULL(l.[strVendorEmpName], l.[strVendorName]) AS [strVendorEmpName], v.[strVendDesc], CAST(ISNULL(NULLIF(l.[MonthlyDeptLimitIncl], ''), '0') AS decimal(19,4)) AS [MonthlyDeptLimitIncl]
+    FROM [dbo].[tblApproversVendEmpLimits] l
+    LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = ISNULL(l.[strVendorEmpName], l.[strVendorName])
+    WHERE l.[intApproverType] = 0
+GO
+
+CREATE VIEW [dbo].[vw_IR_Employee_Monthly]
+AS
+    SELECT ISNULL(l.[strVendorEmpName], l.[strVendorName]) AS [strVendorEmpName], e.[strEmpName], CAST(ISNULL(NULLIF(l.[MonthlyDeptLimitIncl], ''), '0') AS decimal(19,4)) AS [MonthlyDeptLimitIncl]
+    FROM [dbo].[tblApproversVendEmpLimits] l
+    LEFT JOIN [dbo].[tblEmployees] e ON e.[strEmpNumber] = ISNULL(l.[strVendorEmpName], l.[strVendorName])
+    WHERE l.[intApproverType] = 1
+GO
+
+-- Each limited vendor's limit and what its purchase documents of the current month come to.
+CREATE VIEW [dbo].[vw_PO_Limit_Calculations]
+AS
+    SELECT m.[strVendorEmpName], m.[MonthlyDeptLimitIncl] AS [PO_Vendor_Limit],
+        (SELECT SUM(ISNULL(p.[decTotal], 0)) FROM [dbo].[tblOrderDocP] p
+         WHERE p.[strVendName] = m.[strVendorEmpName] AND YEAR(p.[dteJournalDate]) = YEAR(GETDATE()) AND MONTH(p.[dteJournalDate]) = MONTH(GETDATE())) AS [Total_For_Month]
+    FROM [dbo].[vw_PO_Vendor_Monthly] m
+GO
+
+-- Each limited employee's limit and what the internal requisitions for the employee come to this
+-- month (the line's employee, else the document's).
+CREATE VIEW [dbo].[vw_IR_Limit_Calculations]
+AS
+    SELECT m.[strVendorEmpName], m.[MonthlyDeptLimitIncl] AS [PO_Employee_Limit],
+        (SELECT SUM(ISNULL(d.[decAmount], 0)) FROM [dbo].[tblInvIntReqDocDT] d INNER JOIN [dbo].[tblInvIntReqDoc] h ON h.[strInvIntReqDocID] = d.[strInvIntReqDocID]
+         WHERE ISNULL(NULLIF(d.[strEmpNumber], ''), h.[strEmpNumber]) = m.[strVendorEmpName] AND YEAR(h.[dteJournalDate]) = YEAR(GETDATE()) AND MONTH(h.[dteJournalDate]) = MONTH(GETDATE())) AS [Total_For_Month]
+    FROM [dbo].[vw_IR_Employee_Monthly] m
+GO
+
+-- The cost a delivery advice line took out of stock
+ALTER TABLE [dbo].[tblOrderDocDADT] ADD [decCOGS] decimal(19,4) NULL DEFAULT 0
+GO
+
+-- ===================== Inventory ledger by location (001 frmRptInvLedgerLoc) =====================
+-- The inventory movements (tblInvTracking) dated before @Start, for opening figures.
+CREATE FUNCTION [dbo].[fnGetInvTrackingPreValueAsTable] (@Start datetime)
+RETURNS TABLE
+AS
+RETURN
+    SELECT [lngInvTrackID] FROM [dbo].[tblInvTracking] WHERE [dteJournalDate] < CAST(@Start AS date)
+GO
+
+-- The inventory movements dated from @Start to @Finish, both days included.
+CREATE FUNCTION [dbo].[fnGetInvTrackingAsTable] (@Start datetime, @Finish datetime)
+RETURNS TABLE
+AS
+RETURN
+    SELECT [lngInvTrackID] FROM [dbo].[tblInvTracking] WHERE [dteJournalDate] >= CAST(@Start AS date) AND [dteJournalDate] < DATEADD(day, 1, CAST(@Finish AS date))
+GO
+
+-- ===================== Customer statements setup (001 frmRptCustStatementsSetup) =====================
+-- The names the statement run can choose from. @SQType 1: the customers (code, description,
+-- currency, balance as at @SQDate in that currency), sorted by code (@SQSortType '0') or
+-- description; 0: the departments; 2: the customer categories. Customers are those of hire-purchase
+-- categories with @SQIsHP, else the others; active only unless @SQInactive; of @SQTerm when given;
+-- open to @SQUserName by category (not in BP tools mode); matching @SQSearchBy (a LIKE pattern) with
+-- @SQSearch; with open sales orders only with @SQOpenSalesOrders; @SQOmit 1 leaves out settled
+-- customers, 2 those owing less than @SQBalance. Payments and credits on sales orders count in the
+-- balance only with @SQBalIncludeSO.
+CREATE PROCEDURE [dbo].[SPCustStatementsSetup]
+    @SQType int = 1,
+    @SQSortType nvarchar(1) = '0',
+    @SQDate datetime,
+    @SQBPTools bit = 0,
+    @SQUserName nvarchar(255) = NULL,
+    @SQInactive bit = 0,
+    @SQIsHP bit = 0,
+    @SQTerm nvarchar(100) = NULL,
+    @SQOmit int = 0,
+    @SQBalance decimal(19,4) = 0,
+    @SQSearch bit = 0,
+    @SQSearchBy nvarchar(255) = NULL,
+    @SQBalIncludeSO bit = 0,
+    @SQOpenSalesOrders bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    IF @SQType = 0
+        SELECT [intDept], [strDesc] FROM [dbo].[tblDepartments] WHERE @SQInactive = 1 OR ISNULL([bitInactive], 0) = 0 ORDER BY [intDept];
+    ELSE IF @SQType = 2
+        SELECT [strCustCategory], ISNULL([strDesc], '') AS [strDesc] FROM [dbo].[tblCustomerCat]
+        WHERE (@SQInactive = 1 OR ISNULL([bitInactive], 0) = 0) AND ISNULL([bitIsHP], 0) = ISNULL(@SQIsHP, 0)
+          AND (ISNULL(@SQBPTools, 0) = 1 OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = [tblCustomerCat].[strCustCategory])
+               OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = [tblCustomerCat].[strCustCategory] AND s.[strUserName] = @SQUserName))
+        ORDER BY [strCustCategory];
+    ELSE
+        SELECT x.[strCustName], x.[strCustDesc], x.[strCurrency], x.[decBalance]
+        FROM (
+            SELECT c.[strCustName], ISNULL(c.[strCustDesc], '') AS [strCustDesc],
+                ISNULL(NULLIF(c.[strCurrency], ''), (SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE [bitHome] = 1)) AS [strCurrency],
+                CAST(ISNULL((SELECT SUM(CASE WHEN ISNULL(t.[bitIsForeign], 0) = 1 THEN d.[decAmountF] ELSE d.[decAmount] END)
+                    FROM [dbo].[tblCustTrans] t INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+                    WHERE t.[strCustName] = c.[strCustName] AND ISNULL(d.[bitReversed], 0) = 0 AND d.[dteJournalDate] < DATEADD(day, 1, CAST(@SQDate AS date))
+                      AND (ISNULL(@SQBalIncludeSO, 0) = 1 OR t.[strInvDocID] IS NOT NULL OR t.[strOrdDocID] IS NULL)), 0) AS decimal(19,4)) AS [decBalance]
+            FROM [dbo].[tblCustomers] c
+            LEFT JOIN [dbo].[tblCustomerCat] k ON k.[strCustCategory] = c.[strCustCategory]
+            WHERE (@SQInactive = 1 OR ISNULL(c.[bitInactive], 0) = 0)
+              AND ISNULL(k.[bitIsHP], 0) = ISNULL(@SQIsHP, 0)
+              AND (@SQTerm IS NULL OR c.[strTerm] = @SQTerm)
+              AND (ISNULL(@SQBPTools, 0) = 1 OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = c.[strCustCategory])
+                   OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = c.[strCustCategory] AND s.[strUserName] = @SQUserName))
+              AND (ISNULL(@SQSearch, 0) = 0 OR c.[strCustName] LIKE @SQSearchBy OR c.[strCustDesc] LIKE @SQSearchBy)
+              AND (ISNULL(@SQOpenSalesOrders, 0) = 0 OR EXISTS (SELECT 1 FROM [dbo].[tblOrderDoc] o WHERE o.[strCustName] = c.[strCustName] AND o.[intDocType] = 1 AND ISNULL(o.[bitCleared], 0) = 0))
+        ) x
+        WHERE ISNULL(@SQOmit, 0) = 0 OR (@SQOmit = 1 AND x.[decBalance] <> 0) OR (@SQOmit = 2 AND x.[decBalance] >= ISNULL(@SQBalance, 0))
+        ORDER BY CASE WHEN @SQSortType = '1' THEN x.[strCustDesc] ELSE x.[strCustName] END, x.[strCustName];
+END
+GO
+
+-- ===================== Bulk requests for quotation report (001 frmRptBulkRFQ) =====================
+-- The header fields the bulk RFQ print reads (dsPurchBulkRFQ.tblOrderDocRFQ).
+ALTER TABLE [dbo].[tblOrderDocRFQ] ADD [dteRequired] datetime NULL, [strShipTo] nvarchar(max) NULL, [strNotes] nvarchar(max) NULL, [intDept] int NULL, [strAddInfo] nvarchar(max) NULL
+GO
+
+-- The RFQ lines from @SQStart to @SQEnd, read by position: document, date, required date, user,
+-- reference, line, part, description, quantity, vendor, approved, currency, price each, discount %,
+-- discount, line total. Items are the stock items (@IS_ITEMS), service items (@IS_SERVICE) or all
+-- but type 5, active only unless @IS_INACTIVE; with a selection (@SLTITEM_COUNT above 0) only the
+-- chosen categories (@IS_CATEGORY) or parts, sent as a quoted list ('A','B'). @IS_OUTSTANDING keeps
+-- the open RFQs, @IS_APPROVED (@SQAPPROVED) the approved lines.
+CREATE PROCEDURE [dbo].[SPBulkRFQ]
+    @IS_CATEGORY nvarchar(1) = 'N',
+    @ITM_COUNT int = 0,
+    @SLTITEM_COUNT int = 0,
+    @IS_INACTIVE nvarchar(1) = 'N',
+    @IS_ITEMS nvarchar(1) = 'N',
+    @IS_SERVICE nvarchar(1) = 'N',
+    @IS_ALL nvarchar(1) = 'Y',
+    @IS_OUTSTANDING nvarchar(1) = 'N',
+    @IS_APPROVED nvarchar(1) = 'N',
+    @SQAPPROVED int = 0,
+    @SQStart datetime,
+    @SQEnd datetime,
+    @SQCategory nvarchar(max) = NULL,
+    @SQPartNumber nvarchar(max) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT h.[strOrdRFQDocID], h.[dteJournalDate], ISNULL(h.[dteRequired], h.[dteJournalDate]) AS [dteRequired], ISNULL(h.[strUserName], '') AS [strUserName], ISNULL(h.[strReference], '') AS [strReference],
+        ISNULL(d.[intLineNo], 0) AS [intLineNo], d.[strPartNumber], ISNULL(d.[strPartDesc], '') AS [strPartDesc], CAST(ISNULL(d.[decQty], 0) AS decimal(19,4)) AS [decQty],
+        ISNULL(d.[strVendName], '') AS [strVendName], CAST(ISNULL(d.[bitApproved], 0) AS bit) AS [bitApproved], ISNULL(d.[strCurrency], '') AS [strCurrency],
+        CAST(ISNULL(d.[decLinePriceEa], 0) AS decimal(19,4)) AS [decLinePriceEa], CAST(ISNULL(d.[decLineDiscPerc], 0) AS decimal(19,4)) AS [decLineDiscPerc],
+        CAST(ISNULL(d.[decLineDiscAmt], 0) AS decimal(19,4)) AS [decLineDiscAmt], CAST(ISNULL(d.[decLineTotAmt], 0) AS decimal(19,4)) AS [decLineTotAmt]
+    FROM [dbo].[tblOrderDocRFQ] h
+    INNER JOIN [dbo].[tblOrderDocRFQDT] d ON d.[strOrdRFQDocID] = h.[strOrdRFQDocID]
+    INNER JOIN [dbo].[tblInv] i ON i.[strPartNumber] = d.[strPartNumber]
+    WHERE h.[dteJournalDate] >= CAST(@SQStart AS date) AND h.[dteJournalDate] < DATEADD(day, 1, CAST(@SQEnd AS date))
+      AND (@IS_INACTIVE = 'Y' OR ISNULL(i.[bitInactive], 0) = 0)
+      AND ((@IS_ITEMS = 'Y' AND i.[intType] = 1) OR (@IS_SERVICE = 'Y' AND i.[intType] = 4) OR (@IS_ITEMS <> 'Y' AND @IS_SERVICE <> 'Y' AND ISNULL(i.[intType], 0) <> 5))
+      AND (ISNULL(@SLTITEM_COUNT, 0) = 0
+           OR (@IS_CATEGORY = 'Y' AND i.[strCategory] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQCategory, ''), '''', ''), ',')))
+           OR (@IS_CATEGORY <> 'Y' AND i.[strPartNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(ISNULL(@SQPartNumber, ''), '''', ''), ','))))
+      AND (@IS_OUTSTANDING <> 'Y' OR ISNULL(h.[bitCleared], 0) = 0)
+      AND (@IS_APPROVED <> 'Y' OR ISNULL(d.[bitApproved], 0) = ISNULL(@SQAPPROVED, 1))
+    ORDER BY h.[dteJournalDate], h.[strOrdRFQDocID], d.[intLineNo];
+END
+GO
+
+-- ===================== Active contracts report (001 winRptGLActiveContract) =====================
+-- The monthly contract lines running in the period (from @SQdteFromDate to @SQdteToDate, sent as
+-- date text) of the responsible people in @SQstrContactPerson (a comma list), read by position,
+-- all as text: responsible person, contract number, type, description, account, from, to, amount.
+-- Inactive contracts only with @SQbitInactive.
+CREATE PROCEDURE [dbo].[prRptMonthlyContractDtls]
+    @SQstrContactPerson nvarchar(max) = NULL,
+    @SQdteFromDate nvarchar(50),
+    @SQdteToDate nvarchar(50),
+    @SQbitInactive bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @From datetime = CAST(@SQdteFromDate AS datetime), @To datetime = CAST(@SQdteToDate AS datetime);
+    SELECT ISNULL(c.[strContactPerson], '') AS [strContactPerson], ISNULL(c.[strContractNumber], '') AS [strContractNumber], ISNULL(t.[strContractType], '') AS [strContractType],
+        ISNULL(c.[strDescription], '') AS [strDescription], ISNULL(c.[intGLNumber], '') AS [intGLNumber],
+        CONVERT(nvarchar(10), d.[dteFromDate], 120) AS [dteFromDate], CONVERT(nvarchar(10), d.[dteToDate], 120) AS [dteToDate],
+        CONVERT(nvarchar(40), CAST(d.[decAmount] AS decimal(19,2))) AS [decAmount]
+    FROM [dbo].[tblContracts] c
+    INNER JOIN [dbo].[tblContractsDT] d ON d.[lngContractId] = c.[lngId]
+    LEFT JOIN [dbo].[tblContractType] t ON t.[lngId] = c.[lngContractType]
+    WHERE c.[strContactPerson] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](ISNULL(@SQstrContactPerson, ''), ','))
+      AND d.[dteFromDate] < DATEADD(day, 1, CAST(@To AS date)) AND d.[dteToDate] >= CAST(@From AS date)
+      AND (ISNULL(@SQbitInactive, 0) = 1 OR ISNULL(c.[bitInactive], 0) = 0)
+    ORDER BY c.[strContactPerson], c.[strContractNumber], d.[dteFromDate];
+END
+GO
+
+-- ===================== Inventory ledger (001 frmRptInvLedger) =====================
+-- The stock items the ledger covers, with the name of their group: @Filter 0 the inventory asset
+-- account of the item's account set, 1 the category, 2 the account set, 3 the item; @ItemList (a
+-- comma list of those names) narrows it; @IsActive keeps the active items, @IsInActive the inactive.
+CREATE FUNCTION [dbo].[fnRptInvLedgerItems] (@ItemList nvarchar(max), @Filter int, @IsActive bit, @IsInActive bit)
+RETURNS TABLE
+AS
+RETURN
+    SELECT x.[strPartNumber], x.[strDesc], x.[strGrouping]
+    FROM (SELECT i.[strPartNumber], ISNULL(i.[strDesc], '') AS [strDesc], ISNULL(i.[bitInactive], 0) AS [bitInactive],
+              ISNULL(CASE @Filter WHEN 0 THEN s.[intGLAsset] WHEN 1 THEN i.[strCategory] WHEN 2 THEN i.[strAcctSet] ELSE i.[strPartNumber] END, '') AS [strGrouping]
+          FROM [dbo].[tblInv] i LEFT JOIN [dbo].[tblAccountSets] s ON s.[strAcctSet] = i.[strAcctSet]
+          WHERE i.[intType] = 1) x
+    WHERE (ISNULL(@ItemList, '') = '' OR x.[strGrouping] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@ItemList, ',')))
+      AND (ISNULL(@IsActive, 0) = 0 OR x.[bitInactive] = 0)
+      AND (ISNULL(@IsInActive, 0) = 0 OR x.[bitInactive] = 1)
+GO
+
+-- The summary, read by position: part, description, opening quantity, in, out, closing quantity,
+-- opening value, in, out, closing value, group. Opening figures are the items' opening balances
+-- (tblInvExt) and their movements before @Start; in and out are the movements to @Finish.
+CREATE PROCEDURE [dbo].[GeRptInvLedgerSetupReportData]
+    @ItemList nvarchar(max) = NULL,
+    @Filter int = 3,
+    @IsActive bit = 0,
+    @IsInActive bit = 0,
+    @Start datetime,
+    @Finish datetime,
+    @SortDescription bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    WITH m AS (
+        SELECT d.[strPartNumber],
+            SUM(CASE WHEN t.[dteJournalDate] < CAST(@Start AS date) THEN ISNULL(d.[decQty], 0) ELSE 0 END) AS [decQtyBefore],
+            SUM(CASE WHEN t.[dteJournalDate] < CAST(@Start AS date) THEN ISNULL(d.[decValue], 0) ELSE 0 END) AS [decValueBefore],
+            SUM(CASE WHEN t.[dteJournalDate] >= CAST(@Start AS date) THEN ISNULL(d.[decQtyIn], 0) ELSE 0 END) AS [decQtyIn],
+            SUM(CASE WHEN t.[dteJournalDate] >= CAST(@Start AS date) THEN ISNULL(d.[decQtyOut], 0) ELSE 0 END) AS [decQtyOut],
+            SUM(CASE WHEN t.[dteJournalDate] >= CAST(@Start AS date) THEN ISNULL(d.[decValueIn], 0) ELSE 0 END) AS [decValueIn],
+            SUM(CASE WHEN t.[dteJournalDate] >= CAST(@Start AS date) THEN ISNULL(d.[decValueOut], 0) ELSE 0 END) AS [decValueOut]
+        FROM [dbo].[tblInvTrackingDT] d INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+        WHERE t.[dteJournalDate] < DATEADD(day, 1, CAST(@Finish AS date))
+        GROUP BY d.[strPartNumber]
+    ), o AS (
+        SELECT [strPartNumber], SUM(ISNULL([decOpenQty], 0)) AS [decOpenQty], SUM(ISNULL([decOpenValue], 0)) AS [decOpenValue] FROM [dbo].[tblInvExt] GROUP BY [strPartNumber]
+    ), r AS (
+        SELECT i.[strPartNumber], i.[strDesc], i.[strGrouping],
+            ISNULL(o.[decOpenQty], 0) + ISNULL(m.[decQtyBefore], 0) AS [decOpenQty], ISNULL(m.[decQtyIn], 0) AS [decQtyIn], ISNULL(m.[decQtyOut], 0) AS [decQtyOut],
+            ISNULL(o.[decOpenValue], 0) + ISNULL(m.[decValueBefore], 0) AS [decOpenValue], ISNULL(m.[decValueIn], 0) AS [decValueIn], ISNULL(m.[decValueOut], 0) AS [decValueOut]
+        FROM [dbo].[fnRptInvLedgerItems](@ItemList, @Filter, @IsActive, @IsInActive) i
+        LEFT JOIN m ON m.[strPartNumber] = i.[strPartNumber]
+        LEFT JOIN o ON o.[strPartNumber] = i.[strPartNumber]
+    )
+    SELECT [strPartNumber] AS [PartNumber], [strDesc] AS [Description], CAST([decOpenQty] AS decimal(19,4)) AS [OpenQty], CAST([decQtyIn] AS decimal(19,4)) AS [QtyIn],
+        CAST([decQtyOut] AS decimal(19,4)) AS [QtyOut], CAST([decOpenQty] + [decQtyIn] - [decQtyOut] AS decimal(19,4)) AS [OnHand],
+        CAST([decOpenValue] AS decimal(19,4)) AS [OpenVal], CAST([decValueIn] AS decimal(19,4)) AS [ValIn], CAST([decValueOut] AS decimal(19,4)) AS [ValOut],
+        CAST([decOpenValue] + [decValueIn] - [decValueOut] AS decimal(19,4)) AS [Balance], [strGrouping] AS [Grouping]
+    FROM r
+    ORDER BY [strGrouping], CASE WHEN ISNULL(@SortDescription, 0) = 1 THEN [strDesc] ELSE [strPartNumber] END, [strPartNumber];
+END
+GO
+
+-- The detail, read by position: group, part, date, source, journal, quantity, quantity brought
+-- forward, value, value brought forward, reference, unit cost, selling price each, description, and
+-- 0 for each item's "Balance Forward" row on @Start (the program runs the balances on from it) or 1
+-- for a movement. @Omit leaves out items with nothing on hand, no value and no movement; movements
+-- run in posting order with @SortChrono, else by date.
+CREATE PROCEDURE [dbo].[GeRptInvLedgerSetupDetailsReportData]
+    @ItemList nvarchar(max) = NULL,
+    @Filter int = 3,
+    @IsActive bit = 0,
+    @IsInActive bit = 0,
+    @Start datetime,
+    @Finish datetime,
+    @SortDescription bit = 0,
+    @Omit bit = 0,
+    @SortChrono bit = 0
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @From datetime = CAST(@Start AS date), @To datetime = DATEADD(day, 1, CAST(@Finish AS date));
+    WITH mv AS (
+        SELECT d.[strPartNumber], t.[dteJournalDate], ISNULL(t.[strSource], d.[strSource]) AS [strSource], ISNULL(t.[lngJourID], 0) AS [lngJourID], t.[lngInvTrackID], d.[intLineNo],
+            ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[decValue], 0) AS [decValue], ISNULL(t.[strComment], '') AS [strComment], ISNULL(d.[decRevenue], 0) AS [decRevenue]
+        FROM [dbo].[tblInvTrackingDT] d INNER JOIN [dbo].[tblInvTracking] t ON t.[lngInvTrackID] = d.[lngInvTrackID]
+        WHERE t.[dteJournalDate] < @To
+    ), b AS (
+        SELECT i.[strPartNumber], i.[strDesc], i.[strGrouping],
+            ISNULL((SELECT SUM(ISNULL(e.[decOpenQty], 0)) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber]), 0)
+              + ISNULL((SELECT SUM(mv.[decQty]) FROM mv WHERE mv.[strPartNumber] = i.[strPartNumber] AND mv.[dteJournalDate] < @From), 0) AS [decQtyBF],
+            ISNULL((SELECT SUM(ISNULL(e.[decOpenValue], 0)) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = i.[strPartNumber]), 0)
+              + ISNULL((SELECT SUM(mv.[decValue]) FROM mv WHERE mv.[strPartNumber] = i.[strPartNumber] AND mv.[dteJournalDate] < @From), 0) AS [decValueBF],
+            (SELECT COUNT(*) FROM mv WHERE mv.[strPartNumber] = i.[strPartNumber] AND mv.[dteJournalDate] >= @From) AS [intMoves]
+        FROM [dbo].[fnRptInvLedgerItems](@ItemList, @Filter, @IsActive, @IsInActive) i
+    ), x AS (
+        SELECT b.[strGrouping], b.[strPartNumber], b.[strDesc], @From AS [dteDate], 'Balance Forward' AS [strSource], CAST(0 AS bigint) AS [lngJourID], CAST(0 AS decimal(19,4)) AS [decQty],
+            CAST(b.[decQtyBF] AS decimal(19,4)) AS [decQtyBF], CAST(0 AS decimal(19,4)) AS [decValue], CAST(b.[decValueBF] AS decimal(19,4)) AS [decValueBF], '' AS [strReference],
+            CAST(0 AS decimal(19,4)) AS [decUnitCost], CAST(0 AS decimal(19,4)) AS [decSelling], 0 AS [intRow], CAST(0 AS bigint) AS [lngInvTrackID], 0 AS [intLineNo]
+        FROM b
+        WHERE ISNULL(@Omit, 0) = 0 OR b.[decQtyBF] <> 0 OR b.[decValueBF] <> 0 OR b.[intMoves] > 0
+        UNION ALL
+        SELECT b.[strGrouping], b.[strPartNumber], b.[strDesc], mv.[dteJournalDate], ISNULL(mv.[strSource], ''), CAST(mv.[lngJourID] AS bigint), CAST(mv.[decQty] AS decimal(19,4)),
+            CAST(0 AS decimal(19,4)), CAST(mv.[decValue] AS decimal(19,4)), CAST(0 AS decimal(19,4)), mv.[strComment],
+            CAST(CASE WHEN mv.[decQty] = 0 THEN 0 ELSE ABS(mv.[decValue] / mv.[decQty]) END AS decimal(19,4)),
+            CAST(CASE WHEN mv.[decQty] = 0 THEN 0 ELSE ABS(mv.[decRevenue] / mv.[decQty]) END AS decimal(19,4)), 1, mv.[lngInvTrackID], mv.[intLineNo]
+        FROM b INNER JOIN mv ON mv.[strPartNumber] = b.[strPartNumber]
+        WHERE mv.[dteJournalDate] >= @From
+    )
+    SELECT [strGrouping], [strPartNumber], [dteDate], [strSource], [lngJourID], [decQty], [decQtyBF], [decValue], [decValueBF], [strReference], [decUnitCost], [decSelling], [strDesc], [intRow]
+    FROM x
+    ORDER BY [strGrouping], CASE WHEN ISNULL(@SortDescription, 0) = 1 THEN [strDesc] ELSE [strPartNumber] END, [strPartNumber], [intRow],
+        CASE WHEN ISNULL(@SortChrono, 0) = 1 THEN CAST(0 AS datetime) ELSE [dteDate] END, [lngInvTrackID], [intLineNo];
+END
+GO
+
+-- ===================== Bin quantity checks and repairs (001 frmInvCountNew, frmDataChecks) =====================
+-- The item locations kept in bins whose bin quantities do not add up to the quantity on hand.
+CREATE PROCEDURE [dbo].[CheckBinMismatched]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT e.[strPartNumber], e.[strLocName], CAST(ISNULL(e.[decOnHand], 0) AS decimal(19,4)) AS [decOnHand], CAST(SUM(ISNULL(b.[decOnHand], 0)) AS decimal(19,4)) AS [decBinOnHand]
+    FROM [dbo].[tblInvExt] e
+    INNER JOIN [dbo].[tblInvExtBin] b ON b.[strPartNumber] = e.[strPartNumber] AND b.[strLocName] = e.[strLocName]
+    GROUP BY e.[strPartNumber], e.[strLocName], e.[decOnHand]
+    HAVING SUM(ISNULL(b.[decOnHand], 0)) <> ISNULL(e.[decOnHand], 0)
+    ORDER BY e.[strPartNumber], e.[strLocName];
+END
+GO
+
+-- Makes the bins add up again: the difference between the on-hand quantity and the bins' total
+-- goes to the item location's default bin (else its first bin), on hand and available.
+CREATE PROCEDURE [dbo].[CorrectInventoryStock]
+    @UserName nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblInvExtBin]
+    SET [decOnHand] = ISNULL([decOnHand], 0) + (SELECT ISNULL(e.[decOnHand], 0) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = [tblInvExtBin].[strPartNumber] AND e.[strLocName] = [tblInvExtBin].[strLocName])
+            - (SELECT SUM(ISNULL(x.[decOnHand], 0)) FROM [dbo].[tblInvExtBin] x WHERE x.[strPartNumber] = [tblInvExtBin].[strPartNumber] AND x.[strLocName] = [tblInvExtBin].[strLocName]),
+        [decAvail] = ISNULL([decAvail], 0) + (SELECT ISNULL(e.[decOnHand], 0) FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = [tblInvExtBin].[strPartNumber] AND e.[strLocName] = [tblInvExtBin].[strLocName])
+            - (SELECT SUM(ISNULL(x.[decOnHand], 0)) FROM [dbo].[tblInvExtBin] x WHERE x.[strPartNumber] = [tblInvExtBin].[strPartNumber] AND x.[strLocName] = [tblInvExtBin].[strLocName])
+    WHERE [lngBinId] = (SELECT TOP 1 y.[lngBinId] FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = [tblInvExtBin].[strPartNumber] AND y.[strLocName] = [tblInvExtBin].[strLocName]
+                         ORDER BY ISNULL(y.[bitDefault], 0) DESC, y.[lngBinId])
+      AND EXISTS (SELECT 1 FROM [dbo].[tblInvExt] e WHERE e.[strPartNumber] = [tblInvExtBin].[strPartNumber] AND e.[strLocName] = [tblInvExtBin].[strLocName]
+                  AND ISNULL(e.[decOnHand], 0) <> (SELECT SUM(ISNULL(x.[decOnHand], 0)) FROM [dbo].[tblInvExtBin] x WHERE x.[strPartNumber] = e.[strPartNumber] AND x.[strLocName] = e.[strLocName]));
+END
+GO
+
+-- Gives each inventory movement of an item location kept in bins that has no bin line one on the
+-- default bin (else the first).
+CREATE PROCEDURE [dbo].[FillMissingTrackingEntries]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblInvTrackingDTBin] ([decQty], [lngBinId], [lngInvTrackId], [intLineNo])
+    SELECT d.[decQty],
+        (SELECT TOP 1 y.[lngBinId] FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = d.[strPartNumber] AND y.[strLocName] = d.[strLocName] ORDER BY ISNULL(y.[bitDefault], 0) DESC, y.[lngBinId]),
+        d.[lngInvTrackID], d.[intLineNo]
+    FROM [dbo].[tblInvTrackingDT] d
+    WHERE EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = d.[strPartNumber] AND y.[strLocName] = d.[strLocName])
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblInvTrackingDTBin] b WHERE b.[lngInvTrackId] = d.[lngInvTrackID] AND b.[intLineNo] = d.[intLineNo]);
+END
+GO
+
+-- Gives each sales and purchase invoice line of an item location kept in bins that has no bin line
+-- one on the default bin (else the first), for the line's stock quantity.
+CREATE PROCEDURE [dbo].[FillMissingDocumentBinEntries]
+AS
+BEGIN
+    SET NOCOUNT ON;
+    INSERT INTO [dbo].[tblInvoiceDocDTBin] ([strInvDocID], [intLineNo], [lngBinId], [decQty])
+    SELECT d.[strInvDocID], d.[intLineNo],
+        (SELECT TOP 1 y.[lngBinId] FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = d.[strPartNumber] AND y.[strLocName] = d.[strLocation] ORDER BY ISNULL(y.[bitDefault], 0) DESC, y.[lngBinId]),
+        ISNULL(NULLIF(d.[decStockQty], 0), d.[decQty])
+    FROM [dbo].[tblInvoiceDocDT] d
+    WHERE EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = d.[strPartNumber] AND y.[strLocName] = d.[strLocation])
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblInvoiceDocDTBin] b WHERE b.[strInvDocID] = d.[strInvDocID] AND b.[intLineNo] = d.[intLineNo]);
+    INSERT INTO [dbo].[tblInvoiceDocPDTBin] ([strInvPDocID], [intLineNo], [lngBinId], [decQty])
+    SELECT d.[strInvPDocID], d.[intLineNo],
+        (SELECT TOP 1 y.[lngBinId] FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = d.[strPartNumber] AND y.[strLocName] = d.[strLocation] ORDER BY ISNULL(y.[bitDefault], 0) DESC, y.[lngBinId]),
+        d.[decStockQty]
+    FROM [dbo].[tblInvoiceDocPDT] d
+    WHERE EXISTS (SELECT 1 FROM [dbo].[tblInvExtBin] y WHERE y.[strPartNumber] = d.[strPartNumber] AND y.[strLocName] = d.[strLocation])
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblInvoiceDocPDTBin] b WHERE b.[strInvPDocID] = d.[strInvPDocID] AND b.[intLineNo] = d.[intLineNo]);
+END
+GO
+
+-- The sales invoices of the period whose total differs from the sum of their lines (with
+-- @Search, those whose number or customer contains it), read by position: document, date,
+-- customer, customer name, total, subtotal, tax, lines exclusive, lines tax, lines total,
+-- difference.
+CREATE PROCEDURE [dbo].[GetAllTotalMismatchedDocuments]
+    @StartDate datetime,
+    @EndDate datetime,
+    @Search nvarchar(255) = NULL
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SELECT x.[strInvDocID], x.[dteJournalDate], x.[strCustName], x.[strCustDesc], x.[decTotal], x.[decSubTotal], x.[decVAT], x.[decLinesExc], x.[decLinesTax], x.[decLinesInc],
+        CAST(x.[decTotal] - x.[decLinesInc] AS decimal(19,4)) AS [decDifference]
+    FROM (
+        SELECT h.[strInvDocID], h.[dteJournalDate], ISNULL(h.[strCustName], '') AS [strCustName], ISNULL(c.[strCustDesc], '') AS [strCustDesc],
+            CAST(ISNULL(h.[decTotal], 0) AS decimal(19,4)) AS [decTotal], CAST(ISNULL(h.[decSubTotal], 0) AS decimal(19,4)) AS [decSubTotal], CAST(ISNULL(h.[decVAT], 0) AS decimal(19,4)) AS [decVAT],
+            CAST(ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblInvoiceDocDT] d WHERE d.[strInvDocID] = h.[strInvDocID]), 0) AS decimal(19,4)) AS [decLinesExc],
+            CAST(ISNULL((SELECT SUM(d.[decLineTaxAmt]) FROM [dbo].[tblInvoiceDocDT] d WHERE d.[strInvDocID] = h.[strInvDocID]), 0) AS decimal(19,4)) AS [decLinesTax],
+            CAST(ISNULL((SELECT SUM(d.[decLineTotInc]) FROM [dbo].[tblInvoiceDocDT] d WHERE d.[strInvDocID] = h.[strInvDocID]), 0) AS decimal(19,4)) AS [decLinesInc]
+        FROM [dbo].[tblInvoiceDoc] h
+        LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = h.[strCustName]
+        WHERE h.[dteJournalDate] >= CAST(@StartDate AS date) AND h.[dteJournalDate] < DATEADD(day, 1, CAST(@EndDate AS date))
+          AND (ISNULL(@Search, '') = '' OR h.[strInvDocID] LIKE '%' + @Search + '%' OR h.[strCustName] LIKE '%' + @Search + '%' OR c.[strCustDesc] LIKE '%' + @Search + '%')
+    ) x
+    WHERE x.[decTotal] <> x.[decLinesInc]
+    ORDER BY x.[dteJournalDate], x.[strInvDocID];
+END
+GO
+
+-- The BI dashboards (DashboardViewEntity): the standard ones and those users made (custom); who
+-- made, changed or removed each is kept in tblCubeTracking (strCubeName 'Dashboard').
+CREATE TABLE [dbo].[tblDashboardViews] (
+    [strViewName] nvarchar(255) NOT NULL PRIMARY KEY,
+    [strDesc] nvarchar(255) NULL,
+    [strViewDefinition] nvarchar(max) NULL,
+    [bitCustomCube] bit NULL DEFAULT 0
+)
+GO
+
+-- ===================== Inventory movements (001 clInvEntry.uCommitInvTrans) =====================
+-- The stock lines clInvEntry sends (GetDataTable, in its column order).
+CREATE TYPE [dbo].[tvpInvEntries] AS TABLE (
+    [PartNumber] nvarchar(100) NULL,
+    [Location] nvarchar(255) NULL,
+    [LineNo] int NULL,
+    [Qty] decimal(19,4) NULL,
+    [AmountAsset] decimal(19,4) NULL,
+    [AmountRevenue] decimal(19,4) NULL,
+    [AmountExp] decimal(19,4) NULL,
+    [AmountVarianceIsCredit] bit NULL,
+    [AmountVariance] decimal(19,4) NULL,
+    [OnHandQty] decimal(19,4) NULL,
+    [RevenueAccountIsOperating] bit NULL,
+    [ExpenseAccountIsOperating] bit NULL,
+    [VarianceAccountIsOperating] bit NULL,
+    [DiscountTax] bit NULL,
+    [StandardCost] decimal(19,4) NULL,
+    [LastReceivedCost] decimal(19,4) NULL,
+    [IsService] bit NULL,
+    [IsBuyout] bit NULL,
+    [MainLineNo] int NULL,
+    [AmountCOGS] decimal(19,4) NULL
+)
+GO
+
+-- The bin lines clInvEntry sends (GetDataTableBin, in its column order).
+CREATE TYPE [dbo].[tvpInvBinEntries] AS TABLE (
+    [lngBinID] bigint NULL,
+    [LineNo] int NULL,
+    [Qty] decimal(19,4) NULL,
+    [OnHandQty] decimal(19,4) NULL,
+    [IsService] bit NULL,
+    [IsBuyout] bit NULL,
+    [PartNumber] nvarchar(100) NULL,
+    [Location] nvarchar(255) NULL,
+    [MainLineNo] int NULL
+)
+GO
+
+-- Writes the movement clInvEntry has valued (uCommitJournal already moved tblInvExt and tblInv):
+-- the tracking record @SQID, a tracking line per stock line (adding lines in at their asset value,
+-- removing lines out, with revenue and cost of sales, the quantity on hand before and after), a bin
+-- line per bin entry, and the bins' quantities (stock items only; the program checks them after).
+-- @MessageOUT is empty when all went through.
+CREATE PROCEDURE [dbo].[uCommitInvTrans]
+    @SQID bigint,
+    @SQSysDate datetime = NULL,
+    @SQJourDate datetime = NULL,
+    @SQUser nvarchar(255) = NULL,
+    @SQJourID bigint = NULL,
+    @SQModule int = NULL,
+    @SQSource nvarchar(100) = NULL,
+    @SQDesc nvarchar(max) = NULL,
+    @SQInvEntryType int = NULL,
+    @SQInvEntryTypeSales int = 1,
+    @SQInvEntryTypeSalesDeliveryAdvice int = 3,
+    @SQInvEntryTypePurchases int = 0,
+    @SQInvEntryTypeAdjustments int = 2,
+    @AddingEntries [dbo].[tvpInvEntries] READONLY,
+    @RemovingEntries [dbo].[tvpInvEntries] READONLY,
+    @AddingBinEntries [dbo].[tvpInvBinEntries] READONLY,
+    @RemovingBinEntries [dbo].[tvpInvBinEntries] READONLY,
+    @MessageOUT varchar(1000) = NULL OUTPUT
+AS
+BEGIN
+    SET NOCOUNT ON;
+    SET @MessageOUT = '';
+    INSERT INTO [dbo].[tblInvTracking] ([lngInvTrackID], [dteJournalDate], [intModule], [strSource], [strComment], [lngJourID], [strUserName])
+    VALUES (@SQID, @SQJourDate, @SQModule, @SQSource, @SQDesc, @SQJourID, @SQUser);
+
+    INSERT INTO [dbo].[tblInvTrackingDT] ([decQty], [lngInvTrackID], [strPartNumber], [strLocName], [decValue], [decQtyIn], [decQtyOut], [decValueIn], [decValueOut], [decRevenue], [decCOGS],
+        [intLineNo], [decOnHand], [bitNegTrans], [decNewOnHand], [strSource], [intMainLineNo], [bitService], [decLastPPUnit])
+    SELECT ISNULL(a.[Qty], 0), @SQID, a.[PartNumber], a.[Location], ISNULL(a.[AmountAsset], 0), ISNULL(a.[Qty], 0), 0, ISNULL(a.[AmountAsset], 0), 0, ISNULL(a.[AmountRevenue], 0), ISNULL(a.[AmountCOGS], 0),
+        a.[LineNo], ISNULL(a.[OnHandQty], 0), CASE WHEN ISNULL(a.[OnHandQty], 0) + ISNULL(a.[Qty], 0) < 0 THEN 1 ELSE 0 END, ISNULL(a.[OnHandQty], 0) + ISNULL(a.[Qty], 0),
+        @SQSource, a.[MainLineNo], CASE WHEN ISNULL(a.[IsService], 0) = 1 OR ISNULL(a.[IsBuyout], 0) = 1 THEN 1 ELSE 0 END, a.[LastReceivedCost]
+    FROM @AddingEntries a;
+
+    INSERT INTO [dbo].[tblInvTrackingDT] ([decQty], [lngInvTrackID], [strPartNumber], [strLocName], [decValue], [decQtyIn], [decQtyOut], [decValueIn], [decValueOut], [decRevenue], [decCOGS],
+        [intLineNo], [decOnHand], [bitNegTrans], [decNewOnHand], [strSource], [intMainLineNo], [bitService], [decLastPPUnit])
+    SELECT -ISNULL(r.[Qty], 0), @SQID, r.[PartNumber], r.[Location], -ISNULL(r.[AmountAsset], 0), 0, ISNULL(r.[Qty], 0), 0, ISNULL(r.[AmountAsset], 0), ISNULL(r.[AmountRevenue], 0), ISNULL(r.[AmountCOGS], 0),
+        r.[LineNo], ISNULL(r.[OnHandQty], 0), CASE WHEN ISNULL(r.[OnHandQty], 0) - ISNULL(r.[Qty], 0) < 0 THEN 1 ELSE 0 END, ISNULL(r.[OnHandQty], 0) - ISNULL(r.[Qty], 0),
+        @SQSource, r.[MainLineNo], CASE WHEN ISNULL(r.[IsService], 0) = 1 OR ISNULL(r.[IsBuyout], 0) = 1 THEN 1 ELSE 0 END, r.[LastReceivedCost]
+    FROM @RemovingEntries r;
+
+    INSERT INTO [dbo].[tblInvTrackingDTBin] ([decQty], [lngBinId], [lngInvTrackId], [intLineNo])
+    SELECT ISNULL([Qty], 0), [lngBinID], @SQID, [LineNo] FROM @AddingBinEntries
+    UNION ALL
+    SELECT -ISNULL([Qty], 0), [lngBinID], @SQID, [LineNo] FROM @RemovingBinEntries;
+
+    UPDATE [dbo].[tblInvExtBin]
+    SET [decOnHand] = ISNULL([decOnHand], 0)
+            + ISNULL((SELECT SUM(ISNULL(b.[Qty], 0)) FROM @AddingBinEntries b WHERE b.[lngBinID] = [tblInvExtBin].[lngBinId] AND b.[PartNumber] = [tblInvExtBin].[strPartNumber] AND b.[Location] = [tblInvExtBin].[strLocName] AND ISNULL(b.[IsService], 0) = 0 AND ISNULL(b.[IsBuyout], 0) = 0), 0)
+            - ISNULL((SELECT SUM(ISNULL(b.[Qty], 0)) FROM @RemovingBinEntries b WHERE b.[lngBinID] = [tblInvExtBin].[lngBinId] AND b.[PartNumber] = [tblInvExtBin].[strPartNumber] AND b.[Location] = [tblInvExtBin].[strLocName] AND ISNULL(b.[IsService], 0) = 0 AND ISNULL(b.[IsBuyout], 0) = 0), 0),
+        [decAvail] = ISNULL([decAvail], 0)
+            + ISNULL((SELECT SUM(ISNULL(b.[Qty], 0)) FROM @AddingBinEntries b WHERE b.[lngBinID] = [tblInvExtBin].[lngBinId] AND b.[PartNumber] = [tblInvExtBin].[strPartNumber] AND b.[Location] = [tblInvExtBin].[strLocName] AND ISNULL(b.[IsService], 0) = 0 AND ISNULL(b.[IsBuyout], 0) = 0), 0)
+            - ISNULL((SELECT SUM(ISNULL(b.[Qty], 0)) FROM @RemovingBinEntries b WHERE b.[lngBinID] = [tblInvExtBin].[lngBinId] AND b.[PartNumber] = [tblInvExtBin].[strPartNumber] AND b.[Location] = [tblInvExtBin].[strLocName] AND ISNULL(b.[IsService], 0) = 0 AND ISNULL(b.[IsBuyout], 0) = 0), 0)
+    WHERE EXISTS (SELECT 1 FROM @AddingBinEntries b WHERE b.[lngBinID] = [tblInvExtBin].[lngBinId] AND b.[PartNumber] = [tblInvExtBin].[strPartNumber] AND b.[Location] = [tblInvExtBin].[strLocName])
+       OR EXISTS (SELECT 1 FROM @RemovingBinEntries b WHERE b.[lngBinID] = [tblInvExtBin].[lngBinId] AND b.[PartNumber] = [tblInvExtBin].[strPartNumber] AND b.[Location] = [tblInvExtBin].[strLocName]);
+END
+GO
+
+-- ===================== Web store items (001 ucInvEcommerceSelection) =====================
+-- The items of the web store selection (GridInv, in its column order): the ticked state, the state
+-- it was loaded with, the part.
+CREATE TYPE [dbo].[InvWebStoreTableType] AS TABLE (
+    [WebstoreItem] bit NULL,
+    [WebstoreItemCheck] bit NULL,
+    [PartNumber] nvarchar(100) NULL
+)
+GO
+
+-- Marks the items whose tick changed as web store items or not, with the time of the change.
+CREATE PROCEDURE [dbo].[UpdateWebStoreItem]
+    @InvWebStoreData [dbo].[InvWebStoreTableType] READONLY
+AS
+BEGIN
+    SET NOCOUNT ON;
+    UPDATE [dbo].[tblInv]
+    SET [bitWebstoreItem] = (SELECT TOP 1 w.[WebstoreItem] FROM @InvWebStoreData w WHERE w.[PartNumber] = [tblInv].[strPartNumber]),
+        [dteWebStoreItemUpdated] = GETDATE()
+    WHERE EXISTS (SELECT 1 FROM @InvWebStoreData w WHERE w.[PartNumber] = [tblInv].[strPartNumber] AND ISNULL(w.[WebstoreItem], 0) <> ISNULL(w.[WebstoreItemCheck], 0));
+END
+GO
+
+-- Zambia's electronic signature devices (ZambiaEFDRegisterConfigEntity) and which device each user
+-- signs with; the minimum tax value rules of items (tblInvItemTax) and the order-number rules of
+-- tax codes (the transaction order number setup).
+CREATE TABLE [dbo].[tblESDRegisterConfig] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strPosSerialNumber] nvarchar(100) NULL,
+    [strIPAddress] nvarchar(100) NULL,
+    [intPort] int NULL,
+    [strPosModel] nvarchar(100) NULL,
+    [strPosSoftVersion] nvarchar(100) NULL,
+    [strPosVendor] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblESDUserMapping] (
+    [intMappingID] int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strUserName] nvarchar(255) NOT NULL,
+    [strPOSSerialNumber] nvarchar(100) NULL,
+    [intSettingID] int NULL
+)
+GO
+
+ALTER TABLE [dbo].[tblInvItemTax] ADD [decMinTaxAmount] decimal(19,4) NULL, [strAffectedTaxCodes] nvarchar(max) NULL, [strOverridingTaxCode] nvarchar(100) NULL
+GO
+
+ALTER TABLE [dbo].[tblTaxCodes] ADD [bitRequiresOrderNumber] bit NULL DEFAULT 0, [strReferenceLabel] nvarchar(100) NULL, [bitSetLength] bit NULL DEFAULT 0, [intMinLength] int NULL, [intMaxLength] int NULL, [bitValidateCharacters] bit NULL DEFAULT 0, [intValidationCharacterType] int NULL
+GO
+
+-- ===================== Work order explosion (001 frmInvWorkOrdersExplode) =====================
+-- The sub-assemblies to build for a work order: each entry of @SQPartLocQty ("part#L#location#Q#
+-- quantity", comma separated) and, level by level, the sub-assemblies in their bills of materials
+-- (what one build uses, times the builds the quantity needs). Read by position: part,
+-- description, location, work centre (none yet), quantity, the item's build quantity, its
+-- additional information, on hand at the location.
+CREATE PROCEDURE [dbo].[SPInvWOExplode]
+    @SQPartLocQty nvarchar(max)
+AS
+BEGIN
+    SET NOCOUNT ON;
+    WITH s AS (
+        SELECT LEFT([Value], CHARINDEX('#L#', [Value]) - 1) AS [strPartNumber],
+            SUBSTRING([Value], CHARINDEX('#L#', [Value]) + 3, CHARINDEX('#Q#', [Value]) - CHARINDEX('#L#', [Value]) - 3) AS [strLocName],
+            CAST(SUBSTRING([Value], CHARINDEX('#Q#', [Value]) + 3, 100) AS decimal(19,4)) AS [decQty]
+        FROM [dbo].[fnSplitStringAsTable](@SQPartLocQty, ',')
+        WHERE CHARINDEX('#L#', [Value]) > 0 AND CHARINDEX('#Q#', [Value]) > 0
+    ), r AS (
+        SELECT [strPartNumber], [strLocName], [decQty], 0 AS [intLevel] FROM s
+        UNION ALL
+        SELECT b.[strPartItemNumber], r.[strLocName],
+            CAST(r.[decQty] / ISNULL(NULLIF(p.[intBOMQty], 0), 1) * ISNULL(b.[intQtyToUse], 0) AS decimal(19,4)), r.[intLevel] + 1
+        FROM r
+        INNER JOIN [dbo].[tblInv] p ON p.[strPartNumber] = r.[strPartNumber]
+        INNER JOIN [dbo].[tblInvBOM] b ON b.[strPartNumber] = r.[strPartNumber] AND (ISNULL(b.[strLocName], '') = '' OR b.[strLocName] = r.[strLocName])
+        INNER JOIN [dbo].[tblInv] c ON c.[strPartNumber] = b.[strPartItemNumber] AND ISNULL(c.[bitUseBOM], 0) = 1
+        WHERE r.[intLevel] < 10
+    )
+    SELECT r.[strPartNumber], ISNULL(i.[strDesc], ''), r.[strLocName], '', r.[decQty], CAST(ISNULL(NULLIF(i.[intBOMQty], 0), 1) AS decimal(19,4)), ISNULL(i.[strAddInfo], ''),
+        CAST(ISNULL(e.[decOnHand], 0) AS decimal(19,4))
+    FROM r
+    LEFT JOIN [dbo].[tblInv] i ON i.[strPartNumber] = r.[strPartNumber]
+    LEFT JOIN [dbo].[tblInvExt] e ON e.[strPartNumber] = r.[strPartNumber] AND e.[strLocName] = r.[strLocName]
+    ORDER BY r.[intLevel], r.[strPartNumber];
+END
+GO
+
+-- The banks Yodlee supports (BankEntity), as last fetched from Yodlee.
+CREATE TABLE [dbo].[tblYodleeBanks] (
+    [Id] bigint NOT NULL PRIMARY KEY,
+    [BankId] nvarchar(100) NULL,
+    [BankName] nvarchar(255) NULL,
+    [CountryISOCode] nvarchar(10) NULL,
+    [IsHome] bit NULL DEFAULT 0
+)
 GO

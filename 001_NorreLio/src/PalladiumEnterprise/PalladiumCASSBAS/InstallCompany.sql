@@ -506,14 +506,14 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 40, 'ZAR');
 GO
 
-INSERT INTO tblCustomers (strCustName, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
-VALUES ('Cash Customer', '', 'Cape Town', '', '', 'ZAR', 'ZA', '1100', 0, 0, '2026-01-01');
-INSERT INTO tblCustomers (strCustName, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
-VALUES ('Blue Bay Traders', '12 Harbour Street', 'Durban', '031 555 0100', 'accounts@bluebay.example', 'ZAR', 'ZA', '1100', 50000, 0, '2026-01-01');
-INSERT INTO tblVendors (strVendName, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID)
-VALUES ('Acme Supplies', '5 Industrial Road', 'Johannesburg', '011 555 0200', 'sales@acme.example', 'ZAR', 'ZA', '2000', '5000', 1, 0, 0, '2026-01-01', GETDATE(), NEWID());
-INSERT INTO tblVendors (strVendName, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID)
-VALUES ('City Power', '1 Civic Centre', 'Cape Town', '021 555 0300', '', 'ZAR', 'ZA', '2000', '6000', 0, 1, 0, '2026-01-01', GETDATE(), NEWID());
+INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
+VALUES ('Cash Customer', 'Cash Customer', '', 'Cape Town', '', '', 'ZAR', 'ZA', '1100', 0, 0, '2026-01-01');
+INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
+VALUES ('Blue Bay Traders', 'Blue Bay Traders', '12 Harbour Street', 'Durban', '031 555 0100', 'accounts@bluebay.example', 'ZAR', 'ZA', '1100', 50000, 0, '2026-01-01');
+INSERT INTO tblVendors (strVendName, strVendDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID)
+VALUES ('Acme Supplies', 'Acme Supplies', '5 Industrial Road', 'Johannesburg', '011 555 0200', 'sales@acme.example', 'ZAR', 'ZA', '2000', '5000', 1, 0, 0, '2026-01-01', GETDATE(), NEWID());
+INSERT INTO tblVendors (strVendName, strVendDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID)
+VALUES ('City Power', 'City Power', '1 Civic Centre', 'Cape Town', '021 555 0300', '', 'ZAR', 'ZA', '2000', '6000', 0, 1, 0, '2026-01-01', GETDATE(), NEWID());
 GO
 
 INSERT INTO tblInvCat (strCategory, strDesc, bitInactive) VALUES ('GEN', 'General', 0);

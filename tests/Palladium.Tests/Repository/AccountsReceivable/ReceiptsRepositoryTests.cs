@@ -6,6 +6,7 @@ using System.Data.SqlClient;
 using System.Linq;
 using System.Threading.Tasks;
 using NorreLio.Palladium.Common.Settings;
+using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Xunit;
@@ -93,6 +94,25 @@ namespace Palladium.Tests.Repository.AccountsReceivable
             Assert.Equal(0, Value<int>("SELECT COUNT(*) FROM tblCustPay"));
             Assert.Equal(0, Value<int>("SELECT COUNT(*) FROM tblJournal"));
             Assert.Equal(115m, (await db.GetReceiptsData("C1", new DateTime(2026, 3, 10), "", false)).Single().Amount);
+        }
+
+        [Fact]
+        public async Task TaxTheCustomerWithheldSettlesThePartOfTheInvoiceTheBankDidNotGet()
+        {
+            Run("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, decBalance) VALUES ('1400', 'Withholding tax receivable', 1, 0, 0);" +
+                "INSERT INTO tblTaxCodeExt (strTaxCode, strTaxName, decRate) VALUES ('WHT', 'Withholding', 15); INSERT INTO tblTaxDef (strTaxName, intSalesAcct) VALUES ('Withholding', '1400')");
+            var db = new ReceiptsDB();
+            var invoice = (await db.GetReceiptsData("C1", new DateTime(2026, 3, 10), "", false)).Single();
+            invoice.ReceiptAmount = 115m;
+            var receipt = Receipt(100m, invoice);
+            receipt.WithholdTaxAmt = -15m;
+            receipt.SelectedWTTaxCode = "WHT";
+            await db.ReceiptRecord(receipt);
+
+            Assert.Empty(await db.GetReceiptsData("C1", new DateTime(2026, 3, 10), "", false));
+            Assert.Equal(100m, Value<decimal>("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1000'"));
+            Assert.Equal(15m, Value<decimal>("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1400'"));
+            Assert.Equal(0m, Value<decimal>("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '2100'"));
         }
     }
 }

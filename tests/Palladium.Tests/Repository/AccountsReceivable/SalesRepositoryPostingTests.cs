@@ -69,6 +69,7 @@ namespace Palladium.Tests.Repository.AccountsReceivable
             Assert.Equal(8m, Value("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'KETTLE'"));
             Assert.Equal(230m, (await db.GetInvoiceDoc("INV1")).Total);
             Assert.Single(await new ReceiptsDB().GetReceiptsData("C1", new DateTime(2026, 3, 10), "", false));
+            Assert.Equal(230m, (await new ReceiptsDB().GetCustData("C1")).BalDue);
 
             await db.ProcessInvoice(Sale(ARSalesType.CreditNote, "CN1"));
             Assert.Equal(0m, Value("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1100'"));

@@ -87,5 +87,21 @@ namespace Palladium.Tests.Repository.PointOfSale
                 }
             }
         }
+
+        [Fact]
+        public async Task TerminalKeepsSalesUntilTheyAreSentOnAndTillThenReportsThemPending()
+        {
+            var dashboard = new POSDashboardDB();
+            var terminal = new TerminalSetupDB();
+            Assert.False(await terminal.IsSyncInvoicePending());
+            await dashboard.SaveOfflineInvoiceData("{\"DocumentNumber\":\"POS7\"}");
+            Assert.True(await terminal.IsSyncInvoicePending());
+
+            var kept = dashboard.GetOfflineInvoiceData().Single();
+            Assert.Contains("POS7", kept.InvoiceData);
+            await dashboard.UpdateOfflineInvoiceDTSyncStatus(1, (int)kept.Id);
+            Assert.False(await terminal.IsSyncInvoicePending());
+            Assert.Empty(dashboard.GetOfflineInvoiceData());
+        }
     }
 }

@@ -124,6 +124,35 @@ namespace Palladium.Tests.Repository.Workshop
             Assert.Null(await db.GetServiceableItemsFromCode("SI000002"));
         }
 
+        [Fact]
+        public async Task PickerListsOpenDocumentsOfTheKindAndTechnicianSchedule()
+        {
+            Run("INSERT INTO tblWSProcessDoc (ProcessDocID, DocType, Cleared, Technician, JobStatus) VALUES ('JB1', 2, 0, 'Tom', 1), ('JB2', 2, 1, 'Tom', 1), ('IJ1', 4, 0, 'Sue', 1);" +
+                "INSERT INTO tblManWIP (strWIPDocID, strJBDocID, lngJourID) VALUES ('WP1', 'JB1', 5)");
+            var picker = new WorkshopDocPickerDB();
+
+            Assert.Equal(new[] { "JB1" }, (await picker.GetProcessDoc(2, false, false)).Select(d => d.ProcessDocID));
+            Assert.Equal(new[] { "JB2", "JB1" }, (await picker.GetProcessDoc(2, true, false)).Select(d => d.ProcessDocID));
+            Assert.Equal(new[] { "IJ1" }, (await picker.GetWSOpenInvoiceJobDoc(false)).Select(d => d.ProcessDocID));
+            Assert.Equal(new[] { ("WP1", "JB1") }, (await picker.GetWorkshopWIPData()).Select(w => (w.WIPDocID, w.JBDocID)));
+            Assert.Equal(new[] { "JB1", "JB2" }, (await new WorkshopScheduleDB().GetSelectedTechnicianData("Tom", 1)).Select(d => d.ProcessDocID));
+        }
+
+        [Fact]
+        public async Task TemplateListingGivesTheChosenTemplatesLines()
+        {
+            var templates = new JobTemplateDB();
+            await templates.SaveJobTemplate(new JobTemplateEntity { JobTemplateCode = "SVC1", JobTemplateDescription = "Service" }, new ObservableCollection<JobTemplateDTEntity> { new JobTemplateDTEntity { LineNo = 1, PartNumber = "OIL", Qty = 2 } });
+            await templates.SaveJobTemplate(new JobTemplateEntity { JobTemplateCode = "SVC2", JobTemplateDescription = "Repair", IsInactive = true }, new ObservableCollection<JobTemplateDTEntity> { new JobTemplateDTEntity { LineNo = 1, PartNumber = "BOLT", Qty = 4 } });
+            var db = new JobTemplateListReportDB();
+
+            Assert.Equal(new[] { "SVC1" }, (await db.LoadJobTempleteList(false, "%%", false)).Select(t => t.JobTemplateCode));
+            Assert.Equal(new[] { "SVC2" }, (await db.LoadJobTempleteList(true, "%pair%", true)).Select(t => t.JobTemplateCode));
+            long id = await templates.GetJobTemplateIdFromCode("SVC2");
+            Assert.Equal(new[] { ("SVC2", "BOLT", 4m) }, (await db.GetJobTemplateListReportData(id.ToString(), "", false)).Select(r => (r.JobTemplateCode, r.PartNumber, r.Qty)));
+            Assert.Equal(2, (await db.GetJobTemplateListReportData("", "", true)).Count());
+        }
+
         object Read(string sql)
         {
             using (var cn = new SqlConnection(_cnnString))

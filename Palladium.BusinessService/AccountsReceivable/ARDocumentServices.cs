@@ -1,0 +1,257 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Linq;
+using Palladium.Common.Helpers;
+using Palladium.Entities;
+
+namespace Palladium.BusinessService.AccountsReceivable
+{
+    /// <summary>Recurring sales entries (tblSalesRE, lines in tblSalesREDT) as the picker lists and deletes them.</summary>
+    public class SalesREPickerService : ServiceBase
+    {
+        internal const string Columns = "strREName AS RecurringName, strCustName AS CustomerNumber, strCustName AS CustomerName, strShipTo AS ShipTo, strReference AS Reference, decSubTotal AS SubTotal, decVAT AS VAT, decTotal AS Total, strNotes AS Notes, " +
+            "strPaidBy AS PaidBy, strSalesName AS SalesName, strAddInfo AS AdditionalInfo, decDiscPerc AS DiscountPerc, decDiscAmt AS DiscountAmount, dteLastProcDate AS LastProcDate";
+
+        public IEnumerable<SalesREEntity> GetSalesRecurringData() => Query<SalesREEntity>("SELECT " + Columns + " FROM tblSalesRE ORDER BY strREName");
+
+        /// <summary>Deletes the entry with its lines; the number of entries deleted.</summary>
+        public int DeleteREEntry(string recurringName)
+        {
+            using (var db = Open(true))
+            {
+                db.Execute("DELETE FROM tblSalesREDT WHERE strREName = @SQName", new { SQName = recurringName });
+                int rows = db.Execute("DELETE FROM tblSalesRE WHERE strREName = @SQName", new { SQName = recurringName });
+                db.Commit();
+                return rows;
+            }
+        }
+    }
+
+    /// <summary>The recurring entries processed in bulk, and all they need, as JSON for the bulk run.</summary>
+    public class SalesREBulkService : ServiceBase
+    {
+        public IEnumerable<SalesREEntity> GetAllSalesREBulkData() => Query<SalesREEntity>("SELECT " + SalesREPickerService.Columns + " FROM tblSalesRE ORDER BY strREName");
+
+        public SalesREBulkPartialEntity GetSalesREBulkProcessData()
+        {
+            return new SalesREBulkPartialEntity
+            {
+                SalesREData = GetAllSalesREBulkData().ToList().JSONSerilaize(),
+                SalesREDTData = Query<SalesREDTCustomEntity>("SELECT * FROM tblSalesREDT ORDER BY strREName, intLineNo", null, "strLocation=Location,imgTaxObj=,bitAllowPrcChg=IsAllowPrcChg").JSONSerilaize(),
+                AccountData = Query<AccountEntity>("SELECT intGLNumber AS GLNumber, strDesc AS Description, intAccType AS AccType FROM tblAccounts ORDER BY intGLNumber").JSONSerilaize(),
+                InvData = Query<InvEntity>("SELECT I.strPartNumber AS PartNumber, I.strDesc AS [Desc], I.intType AS Type, I.strStockUnit AS StockUnit FROM tblInv I WHERE I.strPartNumber IN (SELECT strPartNumber FROM tblSalesREDT)").JSONSerilaize(),
+                InvExData = Query<InvExtEntity>("SELECT strPartNumber AS PartNumber, strLocName AS LocName, ISNULL(decAvail, 0) AS Avail, ISNULL(decOnHand, 0) AS OnHand FROM tblInvExt WHERE strPartNumber IN (SELECT strPartNumber FROM tblSalesREDT)").JSONSerilaize(),
+            };
+        }
+    }
+
+    /// <summary>Sales reserves: invoices kept reserved (tblInvoiceDoc.bitReserved) until they are used.</summary>
+    public class SalesReserveService : ServiceBase
+    {
+        public LastIDEntity GetNextDocNumbersSales() => new SalesService().GetNextDocNumbersSales();
+
+        /// <summary>The customers' default term.</summary>
+        public string GetTerm() => Scalar<string>("SELECT TOP 1 strTerm FROM tblTerms WHERE ISNULL(bitDefCustomers, 0) = 1");
+
+        /// <summary>The first tender type.</summary>
+        public string GetTenderTypes() => Scalar<string>("SELECT TOP 1 strName FROM tblTenderTypes WHERE ISNULL(bitInActive, 0) = 0 ORDER BY intDisplayOrder, strName");
+
+        /// <summary>Keeps the reserve (an invoice held reserved) and the invoice number it took.</summary>
+        public string SaveSalesReserve(InvoiceDocEntity invoiceDocObject, bool isCheckedInvoice, long nextId)
+        {
+            var doc = invoiceDocObject;
+            using (var db = Open(true))
+            {
+                db.Execute("INSERT INTO tblInvoiceDoc (strInvDocID, dteSystemDate, dteJournalDate, strCustName, strReference, decSubTotal, decVAT, decTotal, strTerm, strNotes, bitReserved, bitPrinted, bitEmailed) VALUES (@SQDoc, GETDATE(), @SQDate, @SQCust, @SQRef, @SQSub, 0, @SQTotal, @SQTerm, @SQNotes, @SQReserved, 0, 0)",
+                    new { SQDoc = doc.InvDocID, SQDate = doc.JournalDate ?? DateTime.Today, SQCust = doc.CustName, SQRef = doc.Reference, SQSub = doc.SubTotal, SQTotal = doc.Total, SQTerm = doc.Term, SQNotes = doc.Notes, SQReserved = !isCheckedInvoice });
+                if (db.Execute("UPDATE tblLastIDs SET lngInvNumber = @SQNum WHERE ISNULL(lngInvNumber, 0) < @SQNum", new { SQNum = nextId }) == 0 && db.Scalar<int>("SELECT COUNT(*) FROM tblLastIDs") == 0)
+                    db.Execute("INSERT INTO tblLastIDs (lngInvNumber) VALUES (@SQNum)", new { SQNum = nextId });
+                db.Commit();
+            }
+            return Success;
+        }
+    }
+
+    public class SalesReserveUseService : ServiceBase
+    {
+        /// <summary>The invoices still held as reserves.</summary>
+        public IEnumerable<InvoiceDocEntity> GetSalesReserveUseInvoiceData() => Query<InvoiceDocEntity>("SELECT * FROM tblInvoiceDoc WHERE ISNULL(bitReserved, 0) = 1 ORDER BY strInvDocID", null, "strCurrency=Currency,decExchange=Exchange");
+    }
+
+    /// <summary>A customer's documents at a glance: overdue invoices, open orders and quotes.</summary>
+    public class SalesDocInfoService : ServiceBase
+    {
+        public CustomerEntity GetCustomerDescription(string customerNumber) => Single<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc, strEmail AS Email, strPhone AS Phone FROM tblCustomers WHERE strCustName = @SQCust", new { SQCust = customerNumber });
+
+        /// <summary>The customer's documents still owing on the session date, with how many days each is overdue (workshop ones or the others).</summary>
+        public IEnumerable<SalesDocInfoEntity> GetOverdueInvoices(string customerNumber, DateTime sessionDate, bool IsFromWorkshop)
+        {
+            var rows = Query<SalesDocInfoEntity>("SELECT T.strInvDocID AS Document, T.decInvAmount AS Total, T.strInvDepNumber AS Reference, T.dteJournalDate AS DocumentDate, ISNULL(I.dteRequired, T.dteJournalDate) AS RequiredDate, T.dteDueDate AS DueDate, I.strTerm AS Term, " +
+                "CAST((SELECT SUM(D.decAmount) FROM tblCustTransDT D WHERE D.lngCustTrID = T.lngCustTrID AND ISNULL(D.bitReversed, 0) = 0) AS bigint) AS AmountDue FROM tblCustTrans T LEFT JOIN tblInvoiceDoc I ON I.strInvDocID = T.strInvDocID " +
+                "WHERE T.strCustName = @SQCust AND ISNULL(T.bitSettled, 0) = 0 AND T.strInvDocID IS NOT NULL AND ISNULL(I.bitIsFromWorkshop, 0) = @SQWorkshop ORDER BY T.dteDueDate", new { SQCust = customerNumber, SQWorkshop = IsFromWorkshop });
+            foreach (var row in rows)
+            {
+                long days = (long)(sessionDate.Date - row.DueDate.Date).TotalDays;
+                row.Overdue = days > 0 ? days : 0;
+                row.CurrentDue = days > 0 ? 0 : row.AmountDue;
+            }
+            return rows.Where(r => r.Overdue > 0).ToList();
+        }
+
+        public IEnumerable<OrderDocDTEntity> GetOpenOrders(string customerNumber) => Lines(customerNumber, 1);
+
+        public IEnumerable<OrderDocDTEntity> GetQuotes(string customerNumber) => Lines(customerNumber, 2);
+
+        private IEnumerable<OrderDocDTEntity> Lines(string customerNumber, int docType)
+        {
+            return Query<OrderDocDTEntity>("SELECT D.* FROM tblOrderDocDT D JOIN tblOrderDoc O ON O.strOrdDocID = D.strOrdDocID WHERE O.strCustName = @SQCust AND O.intDocType = @SQType AND ISNULL(O.bitCleared, 0) = 0 ORDER BY D.strOrdDocID, D.intLineNo",
+                new { SQCust = customerNumber, SQType = docType });
+        }
+
+        /// <summary>Where the form is kept on the machine (else for all machines).</summary>
+        public string GetFormLocationForEmailSalesDocInfo(string formDocName, string machineName)
+        {
+            return Scalar<string>("SELECT TOP 1 strForm FROM tblFormsDocs WHERE strName = @SQForm AND (strMachine = @SQMachine OR ISNULL(bitGlobal, 0) = 1) ORDER BY CASE WHEN strMachine = @SQMachine THEN 0 ELSE 1 END",
+                new { SQForm = formDocName, SQMachine = machineName });
+        }
+    }
+
+    /// <summary>Installment plans of installment sales (tblPaymentPlan, one per invoice).</summary>
+    public class PaymentPlanService : ServiceBase
+    {
+        public decimal GetTaxRate(string taxCode) => Scalar<decimal>("SELECT ISNULL(SUM(decRate), 0) FROM tblTaxCodeExt WHERE strTaxCode = @SQCode", new { SQCode = taxCode });
+
+        public string GetCurrencySymbol(string currencyCode) => Scalar<string>("SELECT strCurrSymbol FROM tblCurrency WHERE strCurrency = @SQCurrency", new { SQCurrency = currencyCode });
+
+        /// <summary>Keeps the invoice's plan in place of the one it had.</summary>
+        public string PaymentPlanInsert(PaymentPlanEntity paymentPlanEntityObject, string customerName)
+        {
+            var plan = paymentPlanEntityObject;
+            string invoice = plan.InvDocID ?? plan.InvoiceNr;
+            using (var db = Open(true))
+            {
+                db.Execute("DELETE FROM tblPaymentPlan WHERE strInvDocId = @SQDoc", new { SQDoc = invoice });
+                db.Execute("INSERT INTO tblPaymentPlan (strInvDocId, strCustName, intInstallmentPeriod, decDeposit, dteFirstInstallmentDate, decInstallmentAmount, decLastInstallment, decInterestRate, decInsuranceRate, decTotal, decFcPrtn, decFcLastPrtn, decPenaltyInterestRate, strCurrency, bitIsForeign, decExchange, bitPmntContractAlive) " +
+                    "VALUES (@SQDoc, @SQCust, @SQPeriod, @SQDeposit, @SQFirst, @SQInstallment, @SQLast, @SQInterest, @SQInsurance, @SQTotal, @SQFc, @SQFcLast, @SQPenalty, @SQCurrency, @SQForeign, @SQExchange, 1)",
+                    new { SQDoc = invoice, SQCust = customerName, SQPeriod = plan.InstallmentPeriod, SQDeposit = plan.Deposit, SQFirst = plan.FirstInstallmentDate, SQInstallment = plan.InstallmentAmount, SQLast = plan.LastInstallment, SQInterest = plan.InterestRate,
+                        SQInsurance = plan.InsuranceRate, SQTotal = plan.Total, SQFc = plan.FcPrtn, SQFcLast = plan.FcLastPrtn, SQPenalty = plan.PenaltyInterestRate, SQCurrency = plan.Currency, SQForeign = plan.IsForeign, SQExchange = plan.Exchange == 0 ? 1 : plan.Exchange });
+                db.Commit();
+            }
+            return Success;
+        }
+    }
+
+    /// <summary>Running a sales cycle (tblCycles, its customers tblCyclesC and items tblCyclesI).</summary>
+    public class SalesCycleRunService : ServiceBase
+    {
+        /// <summary>The cycle's customers with the delivery method each receives invoices by.</summary>
+        public IEnumerable<SalesCycleRunEntity> GetDelMethods(string cycName)
+        {
+            return Query<SalesCycleRunEntity>("SELECT C.strCycName AS CycName, ISNULL(K.intDelMethod, 0) AS DelMethod, K.strCustName AS DelMethodOutput FROM tblCyclesC C JOIN tblCustomers K ON K.strCustName = C.strCustName WHERE C.strCycName = @SQCycle ORDER BY K.strCustName", new { SQCycle = cycName });
+        }
+
+        public IEnumerable<InventoryPickerSalesCyclesEntity> GetInvoiceItems(string cycName) => Query<InventoryPickerSalesCyclesEntity>("SELECT strPartNumber AS Number, strDesc AS Description, decQty AS Qty, decPrice AS Price FROM tblCyclesI WHERE strCycName = @SQCycle", new { SQCycle = cycName });
+
+        public string UpdateRunTime(string cycName) { Execute("UPDATE tblCycles SET dteLastProcDate = GETDATE() WHERE strCycName = @SQCycle", new { SQCycle = cycName }); return Success; }
+
+        /// <summary>Marks how the cycle's invoice went out: printed or e-mailed.</summary>
+        public string UpdateDeliveryMethod(string docID, bool doPrint)
+        {
+            Execute(doPrint ? "UPDATE tblInvoiceDoc SET bitPrinted = 1 WHERE strInvDocID = @SQDoc" : "UPDATE tblInvoiceDoc SET bitEmailed = 1 WHERE strInvDocID = @SQDoc", new { SQDoc = docID });
+            return Success;
+        }
+    }
+
+    /// <summary>Collection letters: customers' overdue balances by the receivables ageing periods (tblCoOpts.intRecPeriod1..3).</summary>
+    public class CollectionLettersService : ServiceBase
+    {
+        public CoOptEntity GetRecPeriod() => Single<CoOptEntity>("SELECT TOP 1 * FROM tblCoOpts");
+
+        private int[] Periods()
+        {
+            var row = Table("SELECT TOP 1 ISNULL(intRecPeriod1, 30) AS p1, ISNULL(intRecPeriod2, 60) AS p2, ISNULL(intRecPeriod3, 90) AS p3 FROM tblCoOpts");
+            return row.Rows.Count == 0 ? new[] { 30, 60, 90 } : new[] { Convert.ToInt32(row.Rows[0]["p1"]), Convert.ToInt32(row.Rows[0]["p2"]), Convert.ToInt32(row.Rows[0]["p3"]) };
+        }
+
+        /// <summary>The customer's open documents as at the date, each owing amount put in its ageing period by days since its date.</summary>
+        public IEnumerable<CustTransEntity> GetCustomerCollectionLettersData(string custName, DateTime asAt)
+        {
+            int[] p = Periods();
+            var rows = Query<CustTransEntity>("SELECT T.lngCustTrID AS CustTrID, T.strCustName AS CustName, T.strInvDocID AS InvDocID, T.strInvDepNumber AS InvDepNumber, T.dteJournalDate AS JournalDate, T.dteDueDate AS DueDate, T.intTransType AS TransType, T.decInvAmount AS InvAmount, " +
+                "(SELECT ISNULL(SUM(D.decAmount), 0) FROM tblCustTransDT D WHERE D.lngCustTrID = T.lngCustTrID AND ISNULL(D.bitReversed, 0) = 0 AND D.dteJournalDate <= @SQAsAt) AS Total FROM tblCustTrans T " +
+                "WHERE T.strCustName = @SQCust AND T.dteJournalDate <= @SQAsAt ORDER BY T.dteJournalDate", new { SQCust = custName, SQAsAt = asAt });
+            foreach (var row in rows)
+            {
+                double days = (asAt.Date - (row.JournalDate ?? asAt).Date).TotalDays;
+                if (days < p[0]) row.Current = (int)row.Total;
+                else if (days < p[1]) row.Period2Value = row.Total;
+                else if (days < p[2]) row.Period3Value = row.Total;
+                else row.Period4Value = row.Total;
+            }
+            return rows.Where(r => r.Total != 0).ToList();
+        }
+
+        public IEnumerable<DisplayCollectionLettersEntity> GetCustomerList() => GetCollectionLettersList(DateTime.Today);
+
+        /// <summary>The customers with balances as at the date, aged.</summary>
+        public IEnumerable<DisplayCollectionLettersEntity> GetCollectionLettersList(DateTime asAtDate)
+        {
+            var customers = Query<DisplayCollectionLettersEntity>("SELECT strCustName AS CustName, strCustDesc AS CustDesc FROM tblCustomers WHERE ISNULL(bitInactive, 0) = 0 ORDER BY strCustName");
+            foreach (var customer in customers)
+            {
+                var docs = GetCustomerCollectionLettersData(customer.CustName, asAtDate).ToList();
+                customer.TotalDue = docs.Sum(d => d.Total);
+                customer.Current = docs.Sum(d => d.Current);
+                customer.Period2 = docs.Sum(d => d.Period2Value).ToString("0.00");
+                customer.Period3 = docs.Sum(d => d.Period3Value).ToString("0.00");
+                customer.Period4 = docs.Sum(d => d.Period4Value).ToString("0.00");
+            }
+            return customers.Where(c => c.TotalDue != 0).ToList();
+        }
+    }
+
+    /// <summary>Proofs of delivery: the signed delivery documents attached to invoices (tblDocuments by invoice number).</summary>
+    public class PODImportDocumentService : ServiceBase
+    {
+        /// <summary>The invoices of the period that need a proof of delivery, with how many documents each has.</summary>
+        public IEnumerable<InvoiceDocEntity> GetInvoicePODsData(DateTime startDate, DateTime finishDate)
+        {
+            return Query<InvoiceDocEntity>("SELECT I.*, (SELECT COUNT(*) FROM tblDocuments D WHERE D.strDocumentNumber = I.strInvDocID) AS DocumentCount FROM tblInvoiceDoc I WHERE I.dteJournalDate BETWEEN @SQStart AND @SQEnd AND ISNULL(I.bitNoPODRequired, 0) = 0 ORDER BY I.strInvDocID",
+                new { SQStart = startDate, SQEnd = finishDate }, "strCurrency=Currency,decExchange=Exchange");
+        }
+
+        /// <summary>Attaches the proofs to their invoices (of the period).</summary>
+        public string PODImportDocumentSave(List<DocumentEntity> invPODList, DateTime startDate, DateTime finishDate)
+        {
+            using (var db = Open(true))
+            {
+                foreach (var doc in invPODList ?? new List<DocumentEntity>())
+                {
+                    if (db.Scalar<int>("SELECT COUNT(*) FROM tblInvoiceDoc WHERE strInvDocID = @SQDoc AND dteJournalDate BETWEEN @SQStart AND @SQEnd", new { SQDoc = doc.DocumentNumber, SQStart = startDate, SQEnd = finishDate }) == 0) continue;
+                    db.Execute("INSERT INTO tblDocuments (strDocumentNumber, strFileName, strDescription, strExtension, varFile, dteModified, intSize, strUserName, bitEnc, intAttachOn, strType) VALUES (@SQDoc, @SQFile, @SQDesc, @SQExt, @SQData, GETDATE(), @SQSize, @SQUser, @SQEnc, @SQOn, 'POD')",
+                        new { SQDoc = doc.DocumentNumber, SQFile = doc.FileName, SQDesc = doc.Description, SQExt = doc.Extension, SQData = doc.File, SQSize = doc.Size, SQUser = doc.UserName, SQEnc = doc.IsEnc, SQOn = doc.AttachOn });
+                }
+                db.Commit();
+            }
+            return Success;
+        }
+
+        public IEnumerable<CustomerEntity> GetActiveCustomers() => Query<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc FROM tblCustomers WHERE ISNULL(bitInactive, 0) = 0 ORDER BY strCustName");
+
+        /// <summary>The customers' invoices of the period: all (0), those with a proof (1) or those without (2).</summary>
+        public DataTable GetPODManagementData(string selectedCustomersList, int optionIndex, DateTime ReportStartDate, DateTime ReportFinishDate)
+        {
+            var customers = (selectedCustomersList ?? "").Split(',').Select(c => c.Trim().Trim('\'')).Where(c => c.Length > 0).ToList();
+            var table = Table("SELECT I.strInvDocID, I.dteJournalDate, I.strCustName, I.decTotal, (SELECT COUNT(*) FROM tblDocuments D WHERE D.strDocumentNumber = I.strInvDocID AND D.strType = 'POD') AS intPODs FROM tblInvoiceDoc I " +
+                "WHERE I.dteJournalDate BETWEEN @SQStart AND @SQEnd AND ISNULL(I.bitNoPODRequired, 0) = 0 ORDER BY I.strCustName, I.strInvDocID", new { SQStart = ReportStartDate, SQEnd = ReportFinishDate });
+            foreach (DataRow row in table.Rows.Cast<DataRow>().ToList())
+            {
+                int pods = Convert.ToInt32(row["intPODs"]);
+                if ((customers.Count > 0 && !customers.Contains(Convert.ToString(row["strCustName"]))) || (optionIndex == 1 && pods == 0) || (optionIndex == 2 && pods > 0))
+                    table.Rows.Remove(row);
+            }
+            return table;
+        }
+    }
+}
