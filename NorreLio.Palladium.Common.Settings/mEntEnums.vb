@@ -510,8 +510,8 @@ Public Module mEntEnums
     End Enum
 
     Public Enum PL_POSDrawerStatus
-        OpenPOS = 0
-        Closed = 1
+        Closed = 0
+        OpenPOS = 1
         ClosedAtDayEnd = 2
     End Enum
 

@@ -53,8 +53,8 @@ namespace Palladium.Entities
     {
         private string _accountClass;
         public string AccountClass { get => _accountClass; set => Set(ref _accountClass, value); }
-        private string _accountType;
-        public string AccountType { get => _accountType; set => Set(ref _accountType, value); }
+        private int _accountType;
+        public int AccountType { get => _accountType; set => Set(ref _accountType, value); }
     }
 
     public partial class AccountEntity : BaseEntity
@@ -497,36 +497,36 @@ namespace Palladium.Entities
     {
         private string _assetCode;
         public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
-        private bool _isRevaluationValueActive;
-        public bool IsRevaluationValueActive { get => _isRevaluationValueActive; set => Set(ref _isRevaluationValueActive, value); }
+        private bool? _isRevaluationValueActive;
+        public bool? IsRevaluationValueActive { get => _isRevaluationValueActive; set => Set(ref _isRevaluationValueActive, value); }
         private string _assetDesc;
         public string AssetDesc { get => _assetDesc; set => Set(ref _assetDesc, value); }
-        private decimal _depreciableValue;
-        public decimal DepreciableValue { get => _depreciableValue; set => Set(ref _depreciableValue, value); }
-        private DateTime _disposalDate;
-        public DateTime DisposalDate { get => _disposalDate; set => Set(ref _disposalDate, value); }
+        private decimal? _depreciableValue;
+        public decimal? DepreciableValue { get => _depreciableValue; set => Set(ref _depreciableValue, value); }
+        private DateTime? _disposalDate;
+        public DateTime? DisposalDate { get => _disposalDate; set => Set(ref _disposalDate, value); }
         private string _disposalCode;
         public string DisposalCode { get => _disposalCode; set => Set(ref _disposalCode, value); }
-        private decimal _openingAccumulatedDepreciation1;
-        public decimal OpeningAccumulatedDepreciation1 { get => _openingAccumulatedDepreciation1; set => Set(ref _openingAccumulatedDepreciation1, value); }
+        private decimal? _openingAccumulatedDepreciation1;
+        public decimal? OpeningAccumulatedDepreciation1 { get => _openingAccumulatedDepreciation1; set => Set(ref _openingAccumulatedDepreciation1, value); }
         private decimal? _profitOrLossOnSale;
         public decimal? ProfitOrLossOnSale { get => _profitOrLossOnSale; set => Set(ref _profitOrLossOnSale, value); }
         private bool _inactive;
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
-        private decimal _openingAccumulatedDepreciation2;
-        public decimal OpeningAccumulatedDepreciation2 { get => _openingAccumulatedDepreciation2; set => Set(ref _openingAccumulatedDepreciation2, value); }
-        private decimal _openingAccumulatedDepreciation3;
-        public decimal OpeningAccumulatedDepreciation3 { get => _openingAccumulatedDepreciation3; set => Set(ref _openingAccumulatedDepreciation3, value); }
-        private decimal _openingAccumulatedDepreciation4;
-        public decimal OpeningAccumulatedDepreciation4 { get => _openingAccumulatedDepreciation4; set => Set(ref _openingAccumulatedDepreciation4, value); }
-        private decimal _openingAccumulatedDepreciation5;
-        public decimal OpeningAccumulatedDepreciation5 { get => _openingAccumulatedDepreciation5; set => Set(ref _openingAccumulatedDepreciation5, value); }
-        private decimal _purchasePrice;
-        public decimal PurchasePrice { get => _purchasePrice; set => Set(ref _purchasePrice, value); }
+        private decimal? _openingAccumulatedDepreciation2;
+        public decimal? OpeningAccumulatedDepreciation2 { get => _openingAccumulatedDepreciation2; set => Set(ref _openingAccumulatedDepreciation2, value); }
+        private decimal? _openingAccumulatedDepreciation3;
+        public decimal? OpeningAccumulatedDepreciation3 { get => _openingAccumulatedDepreciation3; set => Set(ref _openingAccumulatedDepreciation3, value); }
+        private decimal? _openingAccumulatedDepreciation4;
+        public decimal? OpeningAccumulatedDepreciation4 { get => _openingAccumulatedDepreciation4; set => Set(ref _openingAccumulatedDepreciation4, value); }
+        private decimal? _openingAccumulatedDepreciation5;
+        public decimal? OpeningAccumulatedDepreciation5 { get => _openingAccumulatedDepreciation5; set => Set(ref _openingAccumulatedDepreciation5, value); }
+        private decimal? _purchasePrice;
+        public decimal? PurchasePrice { get => _purchasePrice; set => Set(ref _purchasePrice, value); }
         private string _assetTypeCode;
         public string AssetTypeCode { get => _assetTypeCode; set => Set(ref _assetTypeCode, value); }
-        private decimal _revaluationValue;
-        public decimal RevaluationValue { get => _revaluationValue; set => Set(ref _revaluationValue, value); }
+        private decimal? _revaluationValue;
+        public decimal? RevaluationValue { get => _revaluationValue; set => Set(ref _revaluationValue, value); }
         private string _field1;
         public string Field1 { get => _field1; set => Set(ref _field1, value); }
         private string _field2;
@@ -553,10 +553,10 @@ namespace Palladium.Entities
         public string Field12 { get => _field12; set => Set(ref _field12, value); }
         private Guid _centerID;
         public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
-        private decimal _residualValue;
-        public decimal ResidualValue { get => _residualValue; set => Set(ref _residualValue, value); }
-        private decimal _disposalAmount;
-        public decimal DisposalAmount { get => _disposalAmount; set => Set(ref _disposalAmount, value); }
+        private decimal? _residualValue;
+        public decimal? ResidualValue { get => _residualValue; set => Set(ref _residualValue, value); }
+        private decimal? _disposalAmount;
+        public decimal? DisposalAmount { get => _disposalAmount; set => Set(ref _disposalAmount, value); }
         private DateTime? _depreciateFrom;
         public DateTime? DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
         private string _vendNumber;
@@ -699,16 +699,16 @@ namespace Palladium.Entities
         public string Code { get => _code; set => Set(ref _code, value); }
         private bool _inactive;
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
-        private bool _nBVDisplay1;
-        public bool NBVDisplay1 { get => _nBVDisplay1; set => Set(ref _nBVDisplay1, value); }
-        private bool _nBVDisplay2;
-        public bool NBVDisplay2 { get => _nBVDisplay2; set => Set(ref _nBVDisplay2, value); }
-        private bool _nBVDisplay3;
-        public bool NBVDisplay3 { get => _nBVDisplay3; set => Set(ref _nBVDisplay3, value); }
-        private bool _nBVDisplay4;
-        public bool NBVDisplay4 { get => _nBVDisplay4; set => Set(ref _nBVDisplay4, value); }
-        private bool _nBVDisplay5;
-        public bool NBVDisplay5 { get => _nBVDisplay5; set => Set(ref _nBVDisplay5, value); }
+        private bool? _nBVDisplay1;
+        public bool? NBVDisplay1 { get => _nBVDisplay1; set => Set(ref _nBVDisplay1, value); }
+        private bool? _nBVDisplay2;
+        public bool? NBVDisplay2 { get => _nBVDisplay2; set => Set(ref _nBVDisplay2, value); }
+        private bool? _nBVDisplay3;
+        public bool? NBVDisplay3 { get => _nBVDisplay3; set => Set(ref _nBVDisplay3, value); }
+        private bool? _nBVDisplay4;
+        public bool? NBVDisplay4 { get => _nBVDisplay4; set => Set(ref _nBVDisplay4, value); }
+        private bool? _nBVDisplay5;
+        public bool? NBVDisplay5 { get => _nBVDisplay5; set => Set(ref _nBVDisplay5, value); }
         private string _depreciationCode1;
         public string DepreciationCode1 { get => _depreciationCode1; set => Set(ref _depreciationCode1, value); }
         private string _depreciationCode2;
@@ -1221,20 +1221,20 @@ namespace Palladium.Entities
         public int SelectedFieldType { get => _selectedFieldType; set => Set(ref _selectedFieldType, value); }
         private DateTime _createdDate;
         public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
-        private string _selectedFieldTypeEntity;
-        public string SelectedFieldTypeEntity { get => _selectedFieldTypeEntity; set => Set(ref _selectedFieldTypeEntity, value); }
+        private FieldTypeMasterEntity _selectedFieldTypeEntity;
+        public FieldTypeMasterEntity SelectedFieldTypeEntity { get => _selectedFieldTypeEntity; set => Set(ref _selectedFieldTypeEntity, value); }
         private DateTime _updatedDate;
         public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private string _fieldName;
         public string FieldName { get => _fieldName; set => Set(ref _fieldName, value); }
-        private string _displayOrder;
-        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
+        private int _displayOrder;
+        public int DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private bool _isCustomField;
         public bool isCustomField { get => _isCustomField; set => Set(ref _isCustomField, value); }
         private bool _isVisibleItemListBtn;
         public bool IsVisibleItemListBtn { get => _isVisibleItemListBtn; set => Set(ref _isVisibleItemListBtn, value); }
-        private string _selectedComboItem;
-        public string SelectedComboItem { get => _selectedComboItem; set => Set(ref _selectedComboItem, value); }
+        private ItemListEntity _selectedComboItem;
+        public ItemListEntity SelectedComboItem { get => _selectedComboItem; set => Set(ref _selectedComboItem, value); }
         private string _createdBy;
         public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
         private string _updatedBy;
@@ -2427,8 +2427,8 @@ namespace Palladium.Entities
         public bool IsUpdateSat { get => _isUpdateSat; set => Set(ref _isUpdateSat, value); }
         private bool _isUpdateSun;
         public bool IsUpdateSun { get => _isUpdateSun; set => Set(ref _isUpdateSun, value); }
-        private DateTime _updateTime;
-        public DateTime UpdateTime { get => _updateTime; set => Set(ref _updateTime, value); }
+        private TimeSpan _updateTime;
+        public TimeSpan UpdateTime { get => _updateTime; set => Set(ref _updateTime, value); }
         private string _centsName;
         public string CentsName { get => _centsName; set => Set(ref _centsName, value); }
         private bool _isErrorRetry;
@@ -2719,8 +2719,8 @@ namespace Palladium.Entities
         public string Name { get => _name; set => Set(ref _name, value); }
         private string _customerName;
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
-        private string _jobTitle;
-        public string JobTitle { get => _jobTitle; set => Set(ref _jobTitle, value); }
+        private long _jobTitle;
+        public long JobTitle { get => _jobTitle; set => Set(ref _jobTitle, value); }
         private string _email;
         public string Email { get => _email; set => Set(ref _email, value); }
         private string _telephone;

@@ -579,8 +579,8 @@ namespace Palladium.Entities
         public decimal DepreciableValue { get => _depreciableValue; set => Set(ref _depreciableValue, value); }
         private string _assetCode;
         public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
-        private DateTime? _depreciateFrom;
-        public DateTime? DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
+        private DateTime _depreciateFrom;
+        public DateTime DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
         private bool _updateGLCode1;
         public bool UpdateGLCode1 { get => _updateGLCode1; set => Set(ref _updateGLCode1, value); }
         private bool _updateGLCode2;
@@ -613,6 +613,21 @@ namespace Palladium.Entities
 
     public partial class DepreciationEntity : BaseEntity
     {
+        public DepreciationEntity() { }
+
+        /// <summary>One line of a depreciation run: the amount goes to Credit on the credit (accumulated) account, else to Debit.</summary>
+        public DepreciationEntity(DateTime transactionDate, string assetDescription, string assetType, string accountNumber, string accountDescription, bool isCredit, decimal amount, DepreciatableAssetEntity asset)
+        {
+            TransactionDate = transactionDate;
+            AssetDescription = assetDescription;
+            AssetType = assetType;
+            AccountNumber = accountNumber;
+            AccountDescription = accountDescription;
+            IsCredit = isCredit;
+            if (isCredit) Credit = amount; else Debit = amount;
+            Asset = asset;
+        }
+
         private decimal _credit;
         public decimal Credit { get => _credit; set => Set(ref _credit, value); }
         private decimal _debit;
@@ -627,8 +642,8 @@ namespace Palladium.Entities
         public string AccountDescription { get => _accountDescription; set => Set(ref _accountDescription, value); }
         private bool _isCredit;
         public bool IsCredit { get => _isCredit; set => Set(ref _isCredit, value); }
-        private decimal _asset;
-        public decimal Asset { get => _asset; set => Set(ref _asset, value); }
+        private DepreciatableAssetEntity _asset;
+        public DepreciatableAssetEntity Asset { get => _asset; set => Set(ref _asset, value); }
         private List<DepreciationEntity> _depreciationList;
         public List<DepreciationEntity> DepreciationList { get => _depreciationList; set => Set(ref _depreciationList, value); }
         private string _assetDescription;
@@ -711,8 +726,8 @@ namespace Palladium.Entities
         public bool Isactive { get => _isactive; set => Set(ref _isactive, value); }
         private decimal _years;
         public decimal Years { get => _years; set => Set(ref _years, value); }
-        private string _calcMethod;
-        public string CalcMethod { get => _calcMethod; set => Set(ref _calcMethod, value); }
+        /// <summary>CalculationMethod as the run of depreciation switches on it.</summary>
+        public NorreLio.Palladium.Common.Settings.mEntEnums.PL_DepreciationCalcMethod CalcMethod => (NorreLio.Palladium.Common.Settings.mEntEnums.PL_DepreciationCalcMethod)CalculationMethod;
         private string _calculationMethodDescription;
         public string CalculationMethodDescription { get => _calculationMethodDescription; set => Set(ref _calculationMethodDescription, value); }
     }

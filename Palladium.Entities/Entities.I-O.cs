@@ -1593,10 +1593,10 @@ namespace Palladium.Entities
         public string DisplayType { get => _displayType; set => Set(ref _displayType, value); }
         private string _acctSet;
         public string AcctSet { get => _acctSet; set => Set(ref _acctSet, value); }
-        private decimal _displayValue;
-        public decimal DisplayValue { get => _displayValue; set => Set(ref _displayValue, value); }
-        private string _value;
-        public string Value { get => _value; set => Set(ref _value, value); }
+        private string _displayValue;
+        public string DisplayValue { get => _displayValue; set => Set(ref _displayValue, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
     }
 
     public partial class InventoryPickerSalesCyclesEntity : BaseEntity
@@ -2569,12 +2569,12 @@ namespace Palladium.Entities
     {
         private string _comment;
         public string Comment { get => _comment; set => Set(ref _comment, value); }
-        private string _debits;
-        public string Debits { get => _debits; set => Set(ref _debits, value); }
-        private int _credits;
-        public int Credits { get => _credits; set => Set(ref _credits, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private decimal _debits;
+        public decimal Debits { get => _debits; set => Set(ref _debits, value); }
+        private decimal _credits;
+        public decimal Credits { get => _credits; set => Set(ref _credits, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _source;
         public string Source { get => _source; set => Set(ref _source, value); }
         private string _gLNumber;
@@ -2918,16 +2918,16 @@ namespace Palladium.Entities
         public bool SelectAll { get => _selectAll; set => Set(ref _selectAll, value); }
         private decimal _adjustedDisplayDaily;
         public decimal AdjustedDisplayDaily { get => _adjustedDisplayDaily; set => Set(ref _adjustedDisplayDaily, value); }
-        private DateTime _orderLeadTime;
-        public DateTime OrderLeadTime { get => _orderLeadTime; set => Set(ref _orderLeadTime, value); }
+        private decimal _orderLeadTime;
+        public decimal OrderLeadTime { get => _orderLeadTime; set => Set(ref _orderLeadTime, value); }
         private decimal _daysSalesinStock;
         public decimal DaysSalesinStock { get => _daysSalesinStock; set => Set(ref _daysSalesinStock, value); }
         private bool _isVisible;
         public bool IsVisible { get => _isVisible; set => Set(ref _isVisible, value); }
         private string _displayNewMinimunLevel;
         public string DisplayNewMinimunLevel { get => _displayNewMinimunLevel; set => Set(ref _displayNewMinimunLevel, value); }
-        private string _safetyFactorPer;
-        public string SafetyFactorPer { get => _safetyFactorPer; set => Set(ref _safetyFactorPer, value); }
+        private decimal _safetyFactorPer;
+        public decimal SafetyFactorPer { get => _safetyFactorPer; set => Set(ref _safetyFactorPer, value); }
         private decimal _displayNewMaxQty;
         public decimal DisplayNewMaxQty { get => _displayNewMaxQty; set => Set(ref _displayNewMaxQty, value); }
         private bool _inclInvForecast;

@@ -393,8 +393,8 @@ namespace Palladium.Entities
 
     public partial class PriceListByStartEndDateEntity : BaseEntity
     {
-        private DateTime? _startDate;
-        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
+        private DateTime _startDate;
+        public DateTime StartDate { get => _startDate; set => Set(ref _startDate, value); }
         private DateTime _endDate;
         public DateTime EndDate { get => _endDate; set => Set(ref _endDate, value); }
         private decimal _price;
@@ -859,8 +859,8 @@ namespace Palladium.Entities
         public string OrdPDocID { get => _ordPDocID; set => Set(ref _ordPDocID, value); }
         private string _customerName;
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
-        private decimal _amount;
-        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
+        private string _amount;
+        public string Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _currency;

@@ -27,7 +27,7 @@ namespace Palladium.BusinessService.Inventory
         /// <summary>The item's stock at each of its locations: the location's kind, the account set and the stock value.</summary>
         public IEnumerable<InventoryLocationEntity> GetInventoryLocationDetails(string partNumber)
         {
-            return Query<InventoryLocationEntity>("SELECT L.strLocName AS LocationName, L.intType AS [Type], L.bitCustSale, L.bitCustReturn, L.bitVendReceive, L.bitVendReturn, L.strDesc AS Description, E.bitDefault, E.strAcctSet, CAST(E.decValue AS nvarchar(50)) AS [Value] " +
+            return Query<InventoryLocationEntity>("SELECT L.strLocName AS LocationName, L.intType AS [Type], L.bitCustSale, L.bitCustReturn, L.bitVendReceive, L.bitVendReturn, L.strDesc AS Description, E.bitDefault, E.strAcctSet, E.decValue AS [Value] " +
                 "FROM tblInvExt E INNER JOIN tblInvLoc L ON L.strLocName = E.strLocName WHERE E.strPartNumber = @SQPartNumber ORDER BY L.strLocName", new { SQPartNumber = partNumber });
         }
 

@@ -147,7 +147,7 @@ namespace Palladium.BusinessService.PointOfSale
         /// <summary>The user's drawer session that is not closed (on the terminal, when one is given).</summary>
         public POSDrawersEntity GetUserAssignedDrawer(string UserName, int terminalId)
         {
-            return Single<POSDrawersEntity>("SELECT TOP 1 " + POSDrawerDropService.DrawerColumns + ", strCashTender AS CashTender, ISNULL(bitAllowChangeUsers, 0) AS IsAllowChangeUsers FROM tblPOSDrs WHERE strAssignedUser = @SQUser AND ISNULL(intStatus, 0) IN (0, 2) " +
+            return Single<POSDrawersEntity>("SELECT TOP 1 " + POSDrawerDropService.DrawerColumns + ", strCashTender AS CashTender, ISNULL(bitAllowChangeUsers, 0) AS IsAllowChangeUsers FROM tblPOSDrs WHERE strAssignedUser = @SQUser AND ISNULL(intStatus, 0) IN (0, 1) " +
                 "AND (@SQTerminal = 0 OR intOfflineTerminalId = @SQTerminal OR intOfflineTerminalId IS NULL) ORDER BY dteSessionDate DESC", new { SQUser = UserName, SQTerminal = terminalId });
         }
 

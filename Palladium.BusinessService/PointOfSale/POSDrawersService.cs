@@ -183,7 +183,7 @@ namespace Palladium.BusinessService.PointOfSale
         /// <summary>Cashes out the drawer's session at day end: what it holds becomes its closing value.</summary>
         public string CashOutDrawer(string drawerName)
         {
-            Execute("UPDATE tblPOSDrs SET intStatus = @SQStatus, dteCashedOut = GETDATE(), decCloseVal = decCurrentVal WHERE strDrawerName = @SQDrawer AND ISNULL(intStatus, 0) IN (0, 2)", new { SQStatus = (int)POSDrawerStatus.CashedOut, SQDrawer = drawerName });
+            Execute("UPDATE tblPOSDrs SET intStatus = @SQStatus, dteCashedOut = GETDATE(), decCloseVal = decCurrentVal WHERE strDrawerName = @SQDrawer AND ISNULL(intStatus, 0) IN (0, 1)", new { SQStatus = (int)POSDrawerStatus.CashedOut, SQDrawer = drawerName });
             return Success;
         }
 

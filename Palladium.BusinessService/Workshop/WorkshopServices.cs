@@ -410,3 +410,134 @@ namespace Palladium.BusinessService.Workshop
         private static List<long> Ids(string list) => (list ?? "").Split(',').Select(s => s.Trim()).Where(s => s.Length > 0).Select(long.Parse).ToList();
     }
 }
+
+namespace Palladium.BusinessService.Workshop
+{
+    /// <summary>The job history report: the customers, owners and items to choose from, and the chosen ones' workshop documents.</summary>
+    public class WSJobHistoryService : ServiceBase
+    {
+        /// <summary>The customers whose number or name matches the pattern (when searching); the inactive ones only when asked for.</summary>
+        public IEnumerable<CustomerEntity> LoadCustomers(bool isCheckedSearch, string searchText, bool isInactive)
+        {
+            return Query<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc, strCustDesc AS Description FROM tblCustomers WHERE (@SQSearching = 0 OR strCustName LIKE @SQSearch OR strCustDesc LIKE @SQSearch) AND (@SQInactive = 1 OR ISNULL(bitInactive, 0) = 0) ORDER BY strCustName",
+                new { SQSearching = isCheckedSearch, SQSearch = searchText, SQInactive = isInactive });
+        }
+
+        public IEnumerable<ServiceableItemsEntity> LoadServiceableItems(bool isCheckedSearch, string searchText, bool isInactive)
+        {
+            return Query<ServiceableItemsEntity>("SELECT * FROM tblWSServiceableItems WHERE (@SQSearching = 0 OR ServiceableItemCode LIKE @SQSearch OR ServiceableItemName LIKE @SQSearch) AND (@SQInactive = 1 OR ISNULL(IsInactive, 0) = 0) ORDER BY ServiceableItemCode",
+                new { SQSearching = isCheckedSearch, SQSearch = searchText, SQInactive = isInactive });
+        }
+
+        public IEnumerable<OwnerEntity> LoadOwners(bool isCheckedSearch, string searchText, bool isInactive)
+        {
+            return Query<OwnerEntity>("SELECT * FROM tblWSOwners WHERE (@SQSearching = 0 OR OwnerName LIKE @SQSearch OR OwnerDesc LIKE @SQSearch) AND (@SQInactive = 1 OR ISNULL(Inactive, 0) = 0) ORDER BY OwnerName",
+                new { SQSearching = isCheckedSearch, SQSearch = searchText, SQInactive = isInactive });
+        }
+
+        /// <summary>
+        /// The workshop documents of the period for the chosen customers (or owners) and
+        /// serviceable items (comma lists; an empty list chooses all), with their lines unless a
+        /// summary is asked for.
+        /// </summary>
+        public IEnumerable<WSJobHistoryReportEntity> GetJobHistoryReportData(string customerOwnerList, string serviceableItemList, DateTime startDate, DateTime finishDate, bool isCheckedSummary, bool IsOwner = false)
+        {
+            var fields = new Dictionary<string, object> { ["SQStart"] = startDate.Date, ["SQEnd"] = finishDate.Date.AddDays(1) };
+            string filter = In(fields, "SQC", IsOwner ? "P.OwnerCode" : "P.CustomerCode", customerOwnerList) + In(fields, "SQI", "P.ServiceableItemCode", serviceableItemList);
+            string lines = isCheckedSummary ? "" : ", D.PartNumber, D.Qty, D.PartDesc, D.LineTotExc AS AmountExcl, D.LineTaxAmt AS Tax, D.LineTotInc AS AmountIncl";
+            string join = isCheckedSummary ? "" : " LEFT JOIN tblWSProcessDocDT D ON D.ProcessDocID = P.ProcessDocID";
+            return Query<WSJobHistoryReportEntity>("SELECT P.ProcessDocID AS JobNumber, P.JournalDate, P.ReferenceNumber AS Reference, P.AddInfo, P.Total, P.CustomerCode, C.strCustDesc AS CustomerDesc, P.OwnerCode AS OwnerName, O.OwnerDesc, " +
+                "P.ServiceableItemName, I.ServiceableItemDescription, P.JobTemplateCode" + lines + " FROM tblWSProcessDoc P LEFT JOIN tblCustomers C ON C.strCustName = P.CustomerCode LEFT JOIN tblWSOwners O ON O.OwnerName = P.OwnerCode " +
+                "LEFT JOIN tblWSServiceableItems I ON I.ServiceableItemCode = P.ServiceableItemCode" + join + " WHERE P.JournalDate >= @SQStart AND P.JournalDate < @SQEnd" + filter + " ORDER BY P.ProcessDocID" + (isCheckedSummary ? "" : ", D.[LineNo]"), fields);
+        }
+
+        // " AND column IN (@p0, …)" for the names in the comma list; nothing for an empty list.
+        private static string In(Dictionary<string, object> fields, string prefix, string column, string list)
+        {
+            var names = (list ?? "").Split(',').Select(s => s.Trim()).Where(s => s.Length > 0).ToList();
+            if (names.Count == 0) return "";
+            for (int i = 0; i < names.Count; i++) fields[prefix + i] = names[i];
+            return " AND " + column + " IN (" + string.Join(", ", names.Select((n, i) => "@" + prefix + i)) + ")";
+        }
+    }
+}
+
+namespace Palladium.BusinessService.Workshop
+{
+    /// <summary>
+    /// The workshop work-in-progress report: what may be chosen (items by the filter's kind,
+    /// technicians, jobs) and the stock issued to the jobs (tblManWIP and tblManWIPCompInv against
+    /// tblWSProcessDoc).
+    /// </summary>
+    public class WSWorkInProgressReportService : ServiceBase
+    {
+        // tblInv.intType of each kind of item the filter offers (FilterItemsEnum Items, Service, Buyout).
+        private static string ItemType(FilterItemsEnum filter) => filter == FilterItemsEnum.Items ? "1" : filter == FilterItemsEnum.Service ? "4" : filter == FilterItemsEnum.Buyout ? "11" : null;
+
+        /// <summary>The codes of the filter's kind (categories the user may see, account sets, items of a type, all items, assets) holding the search text.</summary>
+        public IEnumerable<InventoryFilterReportEntity> LoadItems(string searchText, bool isInactive, FilterItemsEnum filter, string userName)
+        {
+            string sql;
+            switch (filter)
+            {
+                case FilterItemsEnum.Category:
+                    sql = "SELECT C.strCategory AS Code FROM tblInvCat C WHERE (@SQInactive = 1 OR ISNULL(C.bitInactive, 0) = 0) AND C.strCategory LIKE @SQSearch AND (NOT EXISTS (SELECT 1 FROM tblInvCatSec S WHERE S.strCategory = C.strCategory) OR EXISTS (SELECT 1 FROM tblInvCatSec S WHERE S.strCategory = C.strCategory AND S.strUserName = @SQUser)) ORDER BY C.strCategory";
+                    break;
+                case FilterItemsEnum.AccountSets:
+                    sql = "SELECT strAcctSet AS Code FROM tblAccountSets WHERE (@SQInactive = 1 OR ISNULL(blnInactive, 0) = 0) AND strAcctSet LIKE @SQSearch ORDER BY strAcctSet";
+                    break;
+                case FilterItemsEnum.Asset:
+                    sql = "SELECT strAssetCode AS Code FROM tblAssets WHERE strAssetCode LIKE @SQSearch ORDER BY strAssetCode";
+                    break;
+                default:
+                    string type = ItemType(filter);
+                    sql = "SELECT strPartNumber AS Code FROM tblInv WHERE (@SQInactive = 1 OR ISNULL(bitInactive, 0) = 0) AND strPartNumber LIKE @SQSearch" + (type == null ? "" : " AND intType = " + type) + " ORDER BY strPartNumber";
+                    break;
+            }
+            return Query<InventoryFilterReportEntity>(sql, new { SQInactive = isInactive, SQSearch = "%" + (searchText ?? "") + "%", SQUser = userName });
+        }
+
+        /// <summary>The workshop technicians (sales persons marked so) matching the pattern when searching.</summary>
+        public IEnumerable<SalesPersonEntity> LoadTechnicians(bool isCheckedSearch, string searchText, bool isInactive)
+        {
+            return Query<SalesPersonEntity>("SELECT strSalesName, bitInactive FROM tblSalesPersons WHERE bitIsWorkshopTechnician = 1 AND (@SQSearching = 0 OR strSalesName LIKE @SQSearch) AND (@SQInactive = 1 OR ISNULL(bitInactive, 0) = 0) ORDER BY strSalesName",
+                new { SQSearching = isCheckedSearch, SQSearch = searchText, SQInactive = isInactive });
+        }
+
+        /// <summary>The workshop jobs (WSTransactionType.ProcessJob) matching the pattern when searching.</summary>
+        public IEnumerable<ProcessDocEntity> LoadJobs(bool isCheckedSearch, string searchText)
+        {
+            return Query<ProcessDocEntity>("SELECT * FROM tblWSProcessDoc WHERE DocType = @SQType AND (@SQSearching = 0 OR ProcessDocID LIKE @SQSearch) ORDER BY ProcessDocID",
+                new { SQType = (int)WSTransactionType.ProcessJob, SQSearching = isCheckedSearch, SQSearch = searchText });
+        }
+
+        /// <summary>
+        /// The stock issued to workshop jobs in the period, for the chosen items (of the filter's
+        /// kind), customers (or owners), technicians ("- None -" for jobs without one) and jobs;
+        /// an empty list chooses all. The summary adds up each job's issues per item.
+        /// </summary>
+        public IEnumerable<WorkshopWIPReportEntity> GetWSWorkInprogressReportData(string itemList, string customerOwnerList, string technicianList, string jobList, bool isSummary, DateTime startDate, DateTime finishDate, FilterItemsEnum filter, bool IsOwner)
+        {
+            var fields = new Dictionary<string, object> { ["SQStart"] = startDate.Date, ["SQEnd"] = finishDate.Date.AddDays(1) };
+            string itemColumn = filter == FilterItemsEnum.Category ? "I.strCategory" : filter == FilterItemsEnum.AccountSets ? "(SELECT TOP 1 X.strAcctSet FROM tblInvExt X WHERE X.strPartNumber = C.strPartNumber AND X.strLocName = C.strLocation)" : "C.strPartNumber";
+            string filterSql = In(fields, "SQI", itemColumn, itemList) + In(fields, "SQC", IsOwner ? "P.OwnerCode" : "P.CustomerCode", customerOwnerList)
+                + In(fields, "SQT", "ISNULL(NULLIF(P.Technician, ''), '- None -')", technicianList) + In(fields, "SQJ", "P.ProcessDocID", jobList);
+            string jobQty = "ISNULL((SELECT SUM(D.JobQty) FROM tblWSProcessDocDT D WHERE D.ProcessDocID = P.ProcessDocID AND D.PartNumber = C.strPartNumber), 0)";
+            string from = " FROM tblManWIP W INNER JOIN tblManWIPCompInv C ON C.strWIPDocID = W.strWIPDocID INNER JOIN tblWSProcessDoc P ON P.ProcessDocID = W.strJBDocID LEFT JOIN tblInv I ON I.strPartNumber = C.strPartNumber" +
+                " WHERE W.dteJournalDate >= @SQStart AND W.dteJournalDate < @SQEnd" + filterSql;
+            string sql = isSummary
+                ? "SELECT P.ProcessDocID AS JobNumber, C.strPartNumber AS PartNumber, MIN(C.strDesc) AS Description, MIN(CAST(C.intType AS int)) AS Type, MIN(" + jobQty + ") AS JobQty, SUM(ISNULL(C.decPostQty, 0)) AS IssuedQty, SUM(ISNULL(C.decPostAmount, 0)) AS IssuedAmount" + from + " GROUP BY P.ProcessDocID, C.strPartNumber ORDER BY P.ProcessDocID, C.strPartNumber"
+                : "SELECT W.dteJournalDate AS JournalDate, P.ProcessDocID AS JobNumber, W.strWIPDocID AS WIPNumber, C.strPartNumber AS PartNumber, C.strDesc AS Description, CAST(C.intType AS int) AS Type, " + jobQty + " AS JobQty, ISNULL(C.decPostQty, 0) AS IssuedQty, ISNULL(C.decPostAmount, 0) AS IssuedAmount" + from + " ORDER BY P.ProcessDocID, W.strWIPDocID, C.intLineNo";
+            return Query<WorkshopWIPReportEntity>(sql, fields);
+        }
+
+        // " AND column IN (@p0, …)" for the names in the comma list; nothing for an empty list.
+        private static string In(Dictionary<string, object> fields, string prefix, string column, string list)
+        {
+            var names = (list ?? "").Split(',').Select(s => s.Trim()).Where(s => s.Length > 0).ToList();
+            if (names.Count == 0) return "";
+            for (int i = 0; i < names.Count; i++) fields[prefix + i] = names[i];
+            return " AND " + column + " IN (" + string.Join(", ", names.Select((n, i) => "@" + prefix + i)) + ")";
+        }
+    }
+}

@@ -1494,8 +1494,8 @@ namespace Palladium.Common.Enums
     public enum POSDrawerStatus
     {
         Assigned = 0,
-        CashedOut = 1,
-        InUse = 2,
+        InUse = 1,
+        CashedOut = 2,
     }
 
     public enum PickTicketFlowScenario

@@ -415,8 +415,8 @@ namespace Palladium.Entities.CommonEntity
         public string deviceNo { get => _deviceNo; set => Set(ref _deviceNo, value); }
         private string _placeOfBusiness;
         public string placeOfBusiness { get => _placeOfBusiness; set => Set(ref _placeOfBusiness, value); }
-        private string _invoiceKind;
-        public string invoiceKind { get => _invoiceKind; set => Set(ref _invoiceKind, value); }
+        private int _invoiceKind;
+        public int invoiceKind { get => _invoiceKind; set => Set(ref _invoiceKind, value); }
     }
 
     public partial class ZambiaCountryTransactionHelperEntity : BaseEntity

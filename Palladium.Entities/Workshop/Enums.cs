@@ -5,9 +5,13 @@ namespace Palladium.Entities.Workshop
         PROSPECT = 0,
     }
 
-    public enum CommonConstants
+    public static class CommonConstants
     {
-        FieldType = 0,
+        // A user-defined field's type, as the ID of its row in tblFieldTypeMaster (3 'List').
+        public enum FieldType
+        {
+            ComboBox = 3,
+        }
     }
 
 }

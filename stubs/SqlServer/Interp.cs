@@ -273,6 +273,14 @@ sealed partial class Session
                 if ((p.Options & SetOptions.NoCount) != 0) NoCount = p.IsOn;
                 if ((p.Options & SetOptions.FmtOnly) != 0) FmtOnly = p.IsOn;
                 break;
+            case AlterLoginOptionsStatement a when a.Options.OfType<PasswordAlterPrincipalOption>().FirstOrDefault() is { } pw:
+                // ALTER LOGIN [name] WITH PASSWORD = '...': the login's password changes for this server
+                lock (Server.Lock)
+                {
+                    if (!Server.Settings.Logins.ContainsKey(a.Name.Value)) throw new SqlError(15151, $"Cannot alter the login '{a.Name.Value}', because it does not exist or you do not have permission.", 16);
+                    Server.Settings.Logins[a.Name.Value] = Convert.ToString(Eval(pw.Password, f));
+                }
+                break;
             case SetIdentityInsertStatement: case SetTransactionIsolationLevelStatement: case SetCommandStatement: case SetRowCountStatement:
             case SetStatisticsStatement: case SetOnOffStatement: case SetErrorLevelStatement: case SetTextSizeStatement:
             case CreateSchemaStatement: case CreateLoginStatement: case CreateUserStatement: case AlterLoginStatement: case AlterUserStatement:
@@ -1294,6 +1302,10 @@ sealed partial class Session
                 SendResult(cmd, new List<ColInfo> { new("colid", SqlType.Int), new("name", SqlType.SysName), new("tds_collation_100", new SqlType("varbinary", 5)), new("collation_name", SqlType.SysName) });
                 return true;
             }
+            case "sp_password":
+                // sp_password @old, @new, @loginame (the caller's own login when none is named)
+                lock (Server.Lock) Server.Settings.Logins[args.Count > 2 && args[2].value != null ? Convert.ToString(args[2].value) : Login] = Convert.ToString(args[1].value);
+                return true;
             case "sp_reset_connection":
                 Reset();
                 return true;

@@ -865,9 +865,9 @@ namespace Palladium.ViewModels.ControlPanel
                 IsDocumentGroupboxEnable = true;
             }
 
-            // The hidden value is copied from the displayed name, not looked up from the parallel
+            // The hidden value is the tax code at the displayed name's place in the parallel
             // Description list.
-            SelectedTaxCodeFromHidden = SelectedTaxCodeFrom;
+            SelectedTaxCodeFromHidden = TaxCodeFromHidden?.ElementAtOrDefault(TaxCodeFrom?.IndexOf(SelectedTaxCodeFrom) ?? -1);
 
             Validation();
         }
@@ -881,8 +881,8 @@ namespace Palladium.ViewModels.ControlPanel
             if (!IsTaxCodeGroupboxEnable)
                 return;
 
-            // As with From, the hidden value takes the displayed name directly.
-            SelectedTaxCodeToHidden = SelectedTaxCodeTo;
+            // As with From, the hidden value is the code at the displayed name's place.
+            SelectedTaxCodeToHidden = TaxCodeToHidden?.ElementAtOrDefault(TaxCodeTo?.IndexOf(SelectedTaxCodeTo) ?? -1);
 
             Validation();
         }

@@ -88,6 +88,9 @@ namespace DevExpress.Xpf.Editors
         public bool ValidateOnTextInput { get; set; }
         public bool HasValidationError { get; set; }
         public object ValidationError { get; set; }
+        public static readonly DependencyProperty BorderTemplateProperty =
+            DependencyProperty.Register(nameof(BorderTemplate), typeof(ControlTemplate), typeof(BaseEdit));
+        public ControlTemplate BorderTemplate { get => (ControlTemplate)GetValue(BorderTemplateProperty); set => SetValue(BorderTemplateProperty, value); }
         public InvalidValueBehavior InvalidValueBehavior { get; set; }
         public BaseEditStyleSettings StyleSettings { get; set; }
         public string DisplayText => editValue == null ? string.Empty : Convert.ToString(editValue, CultureInfo.CurrentCulture);

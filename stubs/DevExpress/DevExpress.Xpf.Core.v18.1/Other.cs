@@ -315,11 +315,17 @@ namespace DevExpress.Xpf.Scheduling
 {
     public class SchedulerControl : Control
     {
-        public object SelectedInterval { get; set; }
-        public System.Collections.Generic.IList<object> SelectedAppointments { get; } = new ObservableCollection<object>();
+        public DevExpress.Mvvm.DateTimeRange SelectedInterval { get; set; }
+        public System.Collections.Generic.IList<AppointmentItem> SelectedAppointments { get; } = new ObservableCollection<AppointmentItem>();
         public int ActiveViewIndex { get; set; }
         public event AppointmentWindowShowingEventHandler AppointmentWindowShowing;
         public event PopupMenuShowingEventHandler PopupMenuShowing;
+    }
+
+    /// <summary>An appointment the scheduler shows; Id is the key of the record it came from.</summary>
+    public class AppointmentItem
+    {
+        public object Id { get; set; }
     }
 
     public class AppointmentWindowShowingEventArgs : RoutedEventArgs

@@ -53,7 +53,7 @@ namespace Palladium.Tests.Repository
             var location = (await db.GetInventoryLocationDetails("P1")).Single();
             Assert.Equal("Main store", location.Description);
             Assert.Equal("STD", location.AcctSet);
-            Assert.Equal(12.5m, decimal.Parse(location.Value, System.Globalization.CultureInfo.InvariantCulture));
+            Assert.Equal(12.5m, location.Value);
         }
 
         [Fact]

@@ -3439,6 +3439,7 @@ CREATE TABLE [dbo].[tblOfflineCustomerDT] (
 )
 GO
 
+-- In the order of frmCustomers' positional INSERT (the delivery method goes as @SQstrDelRouteMethod).
 CREATE TABLE [dbo].[tblCustomerLoc] (
     [strCustName] nvarchar(255) NULL,
     [strLocName] nvarchar(255) NULL,
@@ -3451,11 +3452,10 @@ CREATE TABLE [dbo].[tblCustomerLoc] (
     [strDelRouteCode] nvarchar(100) NULL,
     [strCountryCode] nvarchar(100) NULL,
     [strSalesName] nvarchar(255) NULL,
-    [strDelRouteMethod] nvarchar(100) NULL,
+    [strDelMethodCode] nvarchar(100) NULL,
     [decDistance] decimal(19,4) NULL DEFAULT 0,
     [strNumber] nvarchar(100) NULL,
-    [col15] nvarchar(255) NULL,
-    [strDelMethodCode] nvarchar(100) NULL
+    [geoCoord] geography NULL
 )
 GO
 
@@ -4555,9 +4555,7 @@ CREATE TABLE [dbo].[tblInvoiceDocDimensions] (
     [decValue] decimal(19,4) NULL DEFAULT 0,
     [strDimColHeading] nvarchar(100) NULL,
     [bitVisible] bit NULL DEFAULT 0,
-    [bitAllowEditing] bit NULL DEFAULT 0,
-    [strOrdDADocID] nvarchar(100) NULL,
-    [strOrdDocID] nvarchar(100) NULL
+    [bitAllowEditing] bit NULL DEFAULT 0
 )
 GO
 
@@ -7024,7 +7022,12 @@ CREATE TABLE [dbo].[tblOrderDocRFQ] (
     [dteSystemDate] datetime NULL,
     [strUserName] nvarchar(255) NULL,
     [bitPrinted] bit NULL DEFAULT 0,
-    [bitEmailed] bit NULL DEFAULT 0
+    [bitEmailed] bit NULL DEFAULT 0,
+    [dteRequired] datetime NULL,
+    [strShipTo] nvarchar(max) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [intDept] int NULL,
+    [strAddInfo] nvarchar(max) NULL
 )
 GO
 
@@ -22559,10 +22562,6 @@ END
 GO
 
 -- ===================== Bulk requests for quotation report (001 frmRptBulkRFQ) =====================
--- The header fields the bulk RFQ print reads (dsPurchBulkRFQ.tblOrderDocRFQ).
-ALTER TABLE [dbo].[tblOrderDocRFQ] ADD [dteRequired] datetime NULL, [strShipTo] nvarchar(max) NULL, [strNotes] nvarchar(max) NULL, [intDept] int NULL, [strAddInfo] nvarchar(max) NULL
-GO
-
 -- The RFQ lines from @SQStart to @SQEnd, read by position: document, date, required date, user,
 -- reference, line, part, description, quantity, vendor, approved, currency, price each, discount %,
 -- discount, line total. Items are the stock items (@IS_ITEMS), service items (@IS_SERVICE) or all

@@ -153,6 +153,35 @@ namespace Palladium.Tests.Repository.Workshop
             Assert.Equal(2, (await db.GetJobTemplateListReportData("", "", true)).Count());
         }
 
+        [Fact]
+        public async Task JobHistoryGivesTheChosenCustomersJobsOfThePeriod()
+        {
+            Run("INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('C1', 'Acme'), ('C2', 'Bolt');" +
+                "INSERT INTO tblWSProcessDoc (ProcessDocID, CustomerCode, OwnerCode, JournalDate, Total) VALUES ('JB1', 'C1', 'O1', '2026-03-02', 100), ('JB2', 'C2', 'O1', '2026-03-03', 50), ('JB3', 'C1', 'O1', '2026-05-01', 7);" +
+                "INSERT INTO tblWSProcessDocDT (ProcessDocID, [LineNo], PartNumber, Qty, LineTotExc) VALUES ('JB1', 1, 'OIL', 2, 80), ('JB1', 2, 'FILTER', 1, 20)");
+            var db = new WSJobHistoryDB();
+
+            var lines = (await db.GetJobHistoryReportData("C1", "", new DateTime(2026, 3, 1), new DateTime(2026, 3, 31), false)).ToList();
+            Assert.Equal(new[] { ("JB1", "OIL", "Acme"), ("JB1", "FILTER", "Acme") }, lines.Select(l => (l.JobNumber, l.PartNumber, l.CustomerDesc)));
+            Assert.Equal(new[] { "JB1", "JB2" }, (await db.GetJobHistoryReportData("O1", "", new DateTime(2026, 3, 1), new DateTime(2026, 3, 31), true, true)).Select(l => l.JobNumber));
+            Assert.Equal(new[] { "C2" }, (await db.LoadCustomers(true, "%olt%", false)).Select(c => c.CustomerName));
+        }
+
+        [Fact]
+        public async Task WorkInProgressGivesTheStockIssuedToTheChosenJobs()
+        {
+            Run("INSERT INTO tblWSProcessDoc (ProcessDocID, DocType, CustomerCode, Technician) VALUES ('JB1', 2, 'C1', 'Tom'), ('JB2', 2, 'C2', NULL);" +
+                "INSERT INTO tblWSProcessDocDT (ProcessDocID, [LineNo], PartNumber, JobQty) VALUES ('JB1', 1, 'OIL', 5);" +
+                "INSERT INTO tblManWIP (strWIPDocID, strJBDocID, dteJournalDate) VALUES ('WP1', 'JB1', '2026-03-02'), ('WP2', 'JB1', '2026-03-05'), ('WP3', 'JB2', '2026-03-05');" +
+                "INSERT INTO tblManWIPCompInv (strWIPDocID, intLineNo, strPartNumber, decPostQty, decPostAmount) VALUES ('WP1', 1, 'OIL', 2, 20), ('WP2', 1, 'OIL', 1, 10), ('WP3', 1, 'OIL', 4, 40)");
+            var db = new WSWorkInProgressReportDB();
+            DateTime start = new DateTime(2026, 3, 1), end = new DateTime(2026, 3, 31);
+
+            Assert.Equal(new[] { ("WP1", 5m, 2m), ("WP2", 5m, 1m) }, (await db.GetWSWorkInprogressReportData("", "C1", "", "", false, start, end, Palladium.Common.Enums.FilterItemsEnum.Items, false)).Select(r => (r.WIPNumber, r.JobQty, r.IssuedQty)));
+            Assert.Equal(new[] { ("JB2", 40m) }, (await db.GetWSWorkInprogressReportData("OIL", "", "- None -", "", true, start, end, Palladium.Common.Enums.FilterItemsEnum.Items, false)).Select(r => (r.JobNumber, r.IssuedAmount)));
+            Assert.Equal(new[] { "JB1", "JB2" }, (await db.LoadJobs(false, "%%")).Select(j => j.ProcessDocID));
+        }
+
         object Read(string sql)
         {
             using (var cn = new SqlConnection(_cnnString))
