@@ -87,7 +87,7 @@ namespace Palladium.BusinessService
             using (var db = Open(true))
             {
                 var key = new { SQCustName = customerName };
-                if (db.Scalar<int>("SELECT COUNT(*) FROM tblCustTrans WHERE strCustID = @SQCustName OR strCustName = @SQCustName", key) > 0)
+                if (db.Scalar<int>("SELECT COUNT(*) FROM tblCustTrans WHERE strCustName = @SQCustName", key) > 0)
                     throw new InvalidOperationException("The customer " + customerName + " has transactions and cannot be deleted.");
                 foreach (string table in new[] { "tblCustomerEx", "tblCustomerExWT", "tblCustomerLoc", "tblCustomersT", "tblCustomerCenter", "tblCustomerContacts", "tblInvCust" })
                     db.Execute("DELETE FROM " + table + " WHERE strCustName = @SQCustName", key);
@@ -157,11 +157,9 @@ namespace Palladium.BusinessService
             {
                 if (!string.IsNullOrEmpty(customer.OldName) && customer.OldName != customer.CustomerName)
                 {
-                    foreach (string table in new[] { "tblCustomers", "tblCustomerEx", "tblCustomerExWT", "tblCustomerLoc", "tblCustomersT", "tblCustomerCenter", "tblCustomerContacts", "tblInvCust", "tblCustomerF", "tblCustTrans" })
+                    foreach (string table in new[] { "tblCustomers", "tblCustomerEx", "tblCustomerExWT", "tblCustomerLoc", "tblCustomersT", "tblCustomerCenter", "tblCustomerContacts", "tblInvCust", "tblCustomerF", "tblCustTrans", "tblCustPay" })
                         db.Execute("UPDATE " + table + " SET strCustName = @SQCustName WHERE strCustName = @SQOld", new { SQCustName = customer.CustomerName, SQOld = customer.OldName });
                     db.Execute("UPDATE tblCustomers SET strParentCust = @SQCustName WHERE strParentCust = @SQOld", new { SQCustName = customer.CustomerName, SQOld = customer.OldName });
-                    foreach (string table in new[] { "tblCustTrans", "tblCustPay" })
-                        db.Execute("UPDATE " + table + " SET strCustID = @SQCustName WHERE strCustID = @SQOld", new { SQCustName = customer.CustomerName, SQOld = customer.OldName });
                 }
                 db.Upsert("tblCustomers", "strCustName", customer, Map + ",strCustDesc=Description,dteUpdated=");
                 db.Execute("UPDATE tblCustomers SET dteUpdated = GETDATE() WHERE strCustName = @SQCustName", key);
@@ -199,7 +197,7 @@ namespace Palladium.BusinessService
         }
 
         /// <summary>How many transactions the customer has: once any, its currency stays.</summary>
-        public int GetCustTransationID(string CustomerName) => Scalar<int>("SELECT COUNT(*) FROM tblCustTrans WHERE strCustID = @SQCustName OR strCustName = @SQCustName", new { SQCustName = CustomerName });
+        public int GetCustTransationID(string CustomerName) => Scalar<int>("SELECT COUNT(*) FROM tblCustTrans WHERE strCustName = @SQCustName", new { SQCustName = CustomerName });
 
         public CustomerCenterEntity GetCustomeCenters(string customerName)
         {
@@ -209,7 +207,9 @@ namespace Palladium.BusinessService
 
         public string ExcludeCustomerFromCommission(string customerName, bool isExcludeFromCommission)
         {
-            Execute("UPDATE tblCustomers SET bitExclCommission = @SQExclude WHERE strCustName = @SQCustName", new { SQExclude = isExcludeFromCommission, SQCustName = customerName });
+            Execute("DELETE FROM tblCustomerExclCommission WHERE strCustName = @SQCustName", new { SQCustName = customerName });
+            if (isExcludeFromCommission)
+                Execute("INSERT INTO tblCustomerExclCommission (strCustName) VALUES (@SQCustName)", new { SQCustName = customerName });
             return Success;
         }
 

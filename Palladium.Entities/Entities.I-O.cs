@@ -1003,8 +1003,8 @@ namespace Palladium.Entities
         public int ExpiryDateAuthAS { get => _expiryDateAuthAS; set => Set(ref _expiryDateAuthAS, value); }
         private int _expiryDateAuthTR;
         public int ExpiryDateAuthTR { get => _expiryDateAuthTR; set => Set(ref _expiryDateAuthTR, value); }
-        private string _expiryDateAuthDA;
-        public string ExpiryDateAuthDA { get => _expiryDateAuthDA; set => Set(ref _expiryDateAuthDA, value); }
+        private int _expiryDateAuthDA;
+        public int ExpiryDateAuthDA { get => _expiryDateAuthDA; set => Set(ref _expiryDateAuthDA, value); }
         private int _type;
         public int Type { get => _type; set => Set(ref _type, value); }
         private bool _isMethod;
@@ -2844,28 +2844,28 @@ namespace Palladium.Entities
         public string SQGLNumber { get => _sQGLNumber; set => Set(ref _sQGLNumber, value); }
         private bool _isCurrentYearTable;
         public bool IsCurrentYearTable { get => _isCurrentYearTable; set => Set(ref _isCurrentYearTable, value); }
-        private bool _linkREarnings;
-        public bool LinkREarnings { get => _linkREarnings; set => Set(ref _linkREarnings, value); }
-        private bool _linkCEarnings;
-        public bool LinkCEarnings { get => _linkCEarnings; set => Set(ref _linkCEarnings, value); }
-        private bool _linkAP;
-        public bool LinkAP { get => _linkAP; set => Set(ref _linkAP, value); }
+        private string _linkREarnings;
+        public string LinkREarnings { get => _linkREarnings; set => Set(ref _linkREarnings, value); }
+        private string _linkCEarnings;
+        public string LinkCEarnings { get => _linkCEarnings; set => Set(ref _linkCEarnings, value); }
+        private string _linkAP;
+        public string LinkAP { get => _linkAP; set => Set(ref _linkAP, value); }
         private string _linkPurDisc;
         public string LinkPurDisc { get => _linkPurDisc; set => Set(ref _linkPurDisc, value); }
-        private bool _linkAR;
-        public bool LinkAR { get => _linkAR; set => Set(ref _linkAR, value); }
+        private string _linkAR;
+        public string LinkAR { get => _linkAR; set => Set(ref _linkAR, value); }
         private string _linkSalesDisc;
         public string LinkSalesDisc { get => _linkSalesDisc; set => Set(ref _linkSalesDisc, value); }
         private string _linkAssCosts;
         public string LinkAssCosts { get => _linkAssCosts; set => Set(ref _linkAssCosts, value); }
         private string _linkAdjWriteOff;
         public string LinkAdjWriteOff { get => _linkAdjWriteOff; set => Set(ref _linkAdjWriteOff, value); }
-        private bool _defBank;
-        public bool DefBank { get => _defBank; set => Set(ref _defBank, value); }
-        private bool _linkPrePay;
-        public bool LinkPrePay { get => _linkPrePay; set => Set(ref _linkPrePay, value); }
-        private bool _linkDeposit;
-        public bool LinkDeposit { get => _linkDeposit; set => Set(ref _linkDeposit, value); }
+        private string _defBank;
+        public string DefBank { get => _defBank; set => Set(ref _defBank, value); }
+        private string _linkPrePay;
+        public string LinkPrePay { get => _linkPrePay; set => Set(ref _linkPrePay, value); }
+        private string _linkDeposit;
+        public string LinkDeposit { get => _linkDeposit; set => Set(ref _linkDeposit, value); }
         private string _linkExchange;
         public string LinkExchange { get => _linkExchange; set => Set(ref _linkExchange, value); }
         private string _linkGRV;
@@ -3426,8 +3426,8 @@ namespace Palladium.Entities
         public int Type { get => _type; set => Set(ref _type, value); }
         private bool _mandatory;
         public bool Mandatory { get => _mandatory; set => Set(ref _mandatory, value); }
-        private string _listItems;
-        public string ListItems { get => _listItems; set => Set(ref _listItems, value); }
+        private List<string> _listItems;
+        public List<string> ListItems { get => _listItems; set => Set(ref _listItems, value); }
     }
 
     public partial class OptLineFieldListEntity : BaseEntity

@@ -89,8 +89,8 @@ namespace Palladium.Entities
         public bool IsSent { get => _isSent; set => Set(ref _isSent, value); }
         private string _sentBy;
         public string SentBy { get => _sentBy; set => Set(ref _sentBy, value); }
-        private DateTime _sentDate;
-        public DateTime SentDate { get => _sentDate; set => Set(ref _sentDate, value); }
+        private DateTime? _sentDate;
+        public DateTime? SentDate { get => _sentDate; set => Set(ref _sentDate, value); }
         private long _id;
         public long Id { get => _id; set => Set(ref _id, value); }
         private string _serverResponse;
@@ -1782,8 +1782,8 @@ namespace Palladium.Entities
         public ObservableCollection<ItemListEntity> ItemListForComboEntities { get => _itemListForComboEntities; set => Set(ref _itemListForComboEntities, value); }
         private string _fieldName;
         public string FieldName { get => _fieldName; set => Set(ref _fieldName, value); }
-        private string _displayOrder;
-        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
+        private int _displayOrder;
+        public int DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private DateTime _createdDate;
         public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private DateTime _updatedDate;
@@ -2350,8 +2350,8 @@ namespace Palladium.Entities
     {
         private string _term;
         public string Term { get => _term; set => Set(ref _term, value); }
-        private byte _allowedIn;
-        public byte AllowedIn { get => _allowedIn; set => Set(ref _allowedIn, value); }
+        private string _allowedIn;
+        public string AllowedIn { get => _allowedIn; set => Set(ref _allowedIn, value); }
     }
 
     public partial class TerminalSetupEntity : BaseEntity

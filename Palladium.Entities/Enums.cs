@@ -84,14 +84,14 @@ namespace Palladium.Entities
 
     public enum AccountType
     {
-        Liabilities = 0,
-        Expense = 1,
-        Assets = 2,
-        Income = 3,
-        Equity = 4,
-        CurrentEarnings = 5,
-        Financial = 6,
-        Revenue = 7,
+        Assets = 1,
+        Liabilities = 2,
+        Equity = 3,
+        Financial = 3,
+        Income = 4,
+        Revenue = 4,
+        Expense = 5,
+        CurrentEarnings = 6,
     }
 
 }

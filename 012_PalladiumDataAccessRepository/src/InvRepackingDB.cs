@@ -8,7 +8,6 @@ using Palladium.Common;
 using Palladium.Common.Services;
 using Palladium.Entities;
 using Palladium.Entities.Inventory;
-using Palladium.Entities.Processes;
 
 namespace Palladium.DataAccess.Repository
 {

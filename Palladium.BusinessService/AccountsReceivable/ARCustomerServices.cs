@@ -244,8 +244,8 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// <summary>The customer's latest installment plan.</summary>
         public PaymentPlanEntity GetPaymentPlanData(string customerName)
         {
-            return Single<PaymentPlanEntity>("SELECT TOP 1 strInvDocId AS InvDocID, strInvDocId AS InvoiceNr, intInstallmentPeriod AS InstallmentPeriod, decDeposit AS Deposit, dteFirstInstallmentDate AS FirstInstallmentDate, decInstallmentAmount AS InstallmentAmount, decLastInstallment AS LastInstallment, " +
-                "decInterestRate AS InterestRate, decInsuranceRate AS InsuranceRate, decTotal AS Total, decPenaltyInterestRate AS PenaltyInterestRate, strCurrency AS Currency, decExchange AS Exchange FROM tblPaymentPlan WHERE strCustName = @SQCust ORDER BY dteFirstInstallmentDate DESC", new { SQCust = customerName });
+            return Single<PaymentPlanEntity>("SELECT TOP 1 strInvDocId AS InvDocID, strInvDocId AS InvoiceNr, InstallmentPeriod, Deposit, FirstInstallmentDate, InstallmentAmount, LastInstallment, " +
+                "InterestRate, InsuranceRate, Total, decPenaltyInterestRate AS PenaltyInterestRate, strCurrency AS Currency, decExchange AS Exchange FROM tblPaymentPlan WHERE strInvDocId IN (SELECT strInvDocID FROM tblInvoiceDoc WHERE strCustName = @SQCust) ORDER BY FirstInstallmentDate DESC", new { SQCust = customerName });
         }
 
         /// <summary>Tracks the interest invoice just made: the run, and per document what interest it carried.</summary>

@@ -132,9 +132,9 @@ namespace Palladium.BusinessService.AccountsReceivable
             using (var db = Open(true))
             {
                 db.Execute("DELETE FROM tblPaymentPlan WHERE strInvDocId = @SQDoc", new { SQDoc = invoice });
-                db.Execute("INSERT INTO tblPaymentPlan (strInvDocId, strCustName, intInstallmentPeriod, decDeposit, dteFirstInstallmentDate, decInstallmentAmount, decLastInstallment, decInterestRate, decInsuranceRate, decTotal, decFcPrtn, decFcLastPrtn, decPenaltyInterestRate, strCurrency, bitIsForeign, decExchange, bitPmntContractAlive) " +
-                    "VALUES (@SQDoc, @SQCust, @SQPeriod, @SQDeposit, @SQFirst, @SQInstallment, @SQLast, @SQInterest, @SQInsurance, @SQTotal, @SQFc, @SQFcLast, @SQPenalty, @SQCurrency, @SQForeign, @SQExchange, 1)",
-                    new { SQDoc = invoice, SQCust = customerName, SQPeriod = plan.InstallmentPeriod, SQDeposit = plan.Deposit, SQFirst = plan.FirstInstallmentDate, SQInstallment = plan.InstallmentAmount, SQLast = plan.LastInstallment, SQInterest = plan.InterestRate,
+                db.Execute("INSERT INTO tblPaymentPlan (strInvDocId, InstallmentPeriod, Deposit, FirstInstallmentDate, InstallmentAmount, LastInstallment, InterestRate, InsuranceRate, Total, decFcPrtn, decFcLastPrtn, decPenaltyInterestRate, strCurrency, bitIsForeign, decExchange, bitPmntContractAlive) " +
+                    "VALUES (@SQDoc, @SQPeriod, @SQDeposit, @SQFirst, @SQInstallment, @SQLast, @SQInterest, @SQInsurance, @SQTotal, @SQFc, @SQFcLast, @SQPenalty, @SQCurrency, @SQForeign, @SQExchange, 1)",
+                    new { SQDoc = invoice, SQPeriod = plan.InstallmentPeriod, SQDeposit = plan.Deposit, SQFirst = plan.FirstInstallmentDate, SQInstallment = plan.InstallmentAmount, SQLast = plan.LastInstallment, SQInterest = plan.InterestRate,
                         SQInsurance = plan.InsuranceRate, SQTotal = plan.Total, SQFc = plan.FcPrtn, SQFcLast = plan.FcLastPrtn, SQPenalty = plan.PenaltyInterestRate, SQCurrency = plan.Currency, SQForeign = plan.IsForeign, SQExchange = plan.Exchange == 0 ? 1 : plan.Exchange });
                 db.Commit();
             }

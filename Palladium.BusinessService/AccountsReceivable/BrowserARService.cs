@@ -126,8 +126,8 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public PaymentPlanEntity GetPaymentPlanData(string invDocID)
         {
-            return Single<PaymentPlanEntity>("SELECT strInvDocId AS InvDocID, strInvDocId AS InvoiceNr, intInstallmentPeriod AS InstallmentPeriod, decDeposit AS Deposit, dteFirstInstallmentDate AS FirstInstallmentDate, decInstallmentAmount AS InstallmentAmount, decLastInstallment AS LastInstallment, " +
-                "decInterestRate AS InterestRate, decTotal AS Total, decPenaltyInterestRate AS PenaltyInterestRate, strCurrency AS Currency FROM tblPaymentPlan WHERE strInvDocId = @SQDoc", new { SQDoc = invDocID });
+            return Single<PaymentPlanEntity>("SELECT strInvDocId AS InvDocID, strInvDocId AS InvoiceNr, InstallmentPeriod, Deposit, FirstInstallmentDate, InstallmentAmount, LastInstallment, " +
+                "InterestRate, Total, decPenaltyInterestRate AS PenaltyInterestRate, strCurrency AS Currency FROM tblPaymentPlan WHERE strInvDocId = @SQDoc", new { SQDoc = invDocID });
         }
 
         /// <summary>What the customer has paid on the instalment contract and the arrears by the period end.</summary>
@@ -139,7 +139,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public InvoiceDocEntity GetHistoryTrans(string invoiceDocID) => Single<InvoiceDocEntity>("SELECT strInvDocID, ISNULL(bitHistoryTrans, 0) AS HistoryTrans, lngJourID, dteJournalDate FROM tblInvoiceDoc WHERE strInvDocID = @SQDoc", new { SQDoc = invoiceDocID });
 
-        public CustomerPayEntity GetCustPayID(string docNumber) => Single<CustomerPayEntity>("SELECT TOP 1 strSource AS Source, dteJournalDate AS JournalDate, decAmount AS Amount, strCustID AS CustName FROM tblCustPay WHERE strSource = @SQDoc", new { SQDoc = docNumber });
+        public CustomerPayEntity GetCustPayID(string docNumber) => Single<CustomerPayEntity>("SELECT TOP 1 strSource AS Source, dteJournalDate AS JournalDate, decAmount AS Amount, strCustName AS CustName FROM tblCustPay WHERE strSource = @SQDoc", new { SQDoc = docNumber });
 
         public IEnumerable<CustomerInvoice> GetCustomerHistory(string customerNumber)
         {

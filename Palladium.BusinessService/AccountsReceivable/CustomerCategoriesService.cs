@@ -7,7 +7,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// <summary>Customer categories (tblCustomerCat) and the users secured to them (tblCustomerCatSec).</summary>
     public class CustomerCategoriesService : ServiceBase
     {
-        private const string Map = "strDesc=Description,bitIsHP=IsHP,decISDefFinChrge=ISDefFinChrge,decISDefIns=ISDefIns,decISDefDep=ISDefDep,strInstallSaleTaxCode=,decArrPenalty=ArrPenalty,intArrPenalty=";
+        private const string Map = "strDesc=Description,bitIsHP=IsHP,decISDefFinChrge=ISDefFinChrge,decISDefIns=ISDefIns,decISDefDep=ISDefDep,strInstallSaleTaxCode=,decArrPenalty=ArrPenalty";
 
         public IEnumerable<CustomerCategoriesEntity> GetCustomerCategories(bool IsActive)
         {

@@ -17,7 +17,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// </summary>
     public class ReceiptsService : ServiceBase
     {
-        private const string PayMap = "intBankAcct=BankAcct,strCustID=CustName,intPayBy=,strPaidBy=PayByStr,decExchange=Exchange,blnForeignBank=IsForeignBank,decBankExchange=BankExchange,strWHTaxCode=WHTaxCode,decWHPerc=WHPerc,decWHAmt=WHAmt,decWHAmtF=WHAmtF";
+        private const string PayMap = "intBankAcct=BankAcct,strCustName=CustName,intPayBy=,strPaidBy=PayByStr,decExchange=Exchange,blnForeignBank=IsForeignBank,decBankExchange=BankExchange,strWHTaxCode=WHTaxCode,decWHPerc=WHPerc,decWHAmt=WHAmt,decWHAmtF=WHAmtF";
 
         public ReceiptsService()
         {
@@ -65,9 +65,9 @@ namespace Palladium.BusinessService.AccountsReceivable
         public IEnumerable<ReceiptsPickerEntity> GetOpenReceipts(ReceiptPickerCustomEntity receiptPickerCustomEntity)
         {
             var picker = receiptPickerCustomEntity;
-            return Query<ReceiptsPickerEntity>("SELECT P.lngCustPayID AS PayId, P.dteJournalDate AS JournalDate, P.strCustID AS CustomerName, C.strCustDesc AS CustomerDesc, P.strSource AS Source, P.strCurrency AS Currency, " +
-                "ISNULL(P.bitIsForeign, 0) AS IsForeign, P.decAmount AS Amount, P.decAmountF AS AmountF FROM tblCustPay P LEFT JOIN tblCustomers C ON C.strCustName = P.strCustID " +
-                "WHERE ISNULL(P.bitReversed, 0) = 0 AND ISNULL(P.bitReversal, 0) = 0 AND (@SQCust IS NULL OR @SQCust = '' OR P.strCustID = @SQCust) AND (@SQGL IS NULL OR @SQGL = '' OR P.intBankAcct = @SQGL) " +
+            return Query<ReceiptsPickerEntity>("SELECT P.lngCustPayID AS PayId, P.dteJournalDate AS JournalDate, P.strCustName AS CustomerName, C.strCustDesc AS CustomerDesc, P.strSource AS Source, P.strCurrency AS Currency, " +
+                "ISNULL(P.bitIsForeign, 0) AS IsForeign, P.decAmount AS Amount, P.decAmountF AS AmountF FROM tblCustPay P LEFT JOIN tblCustomers C ON C.strCustName = P.strCustName " +
+                "WHERE ISNULL(P.bitReversed, 0) = 0 AND ISNULL(P.bitReversal, 0) = 0 AND (@SQCust IS NULL OR @SQCust = '' OR P.strCustName = @SQCust) AND (@SQGL IS NULL OR @SQGL = '' OR P.intBankAcct = @SQGL) " +
                 "AND (@SQStart IS NULL OR P.dteJournalDate >= @SQStart) AND (@SQEnd IS NULL OR P.dteJournalDate < DATEADD(day, 1, @SQEnd)) ORDER BY P.lngCustPayID DESC",
                 new { SQCust = picker.PickedCustomer, SQGL = picker.GLNumber, SQStart = picker.PickerStartDate, SQEnd = picker.PickerEndDate });
         }
@@ -184,9 +184,9 @@ namespace Palladium.BusinessService.AccountsReceivable
                 journal.Add(deposits, deposit, true, receipt.SourceDoc, department);
                 long journalId = journal.Post();
 
-                db.Execute("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustID, strCustName, strSource, intBankAcct, decAmount, decDeposit, bitReversed, bitReversal, strComment, intDept, " +
+                db.Execute("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, strSource, intBankAcct, decAmount, decDeposit, bitReversed, bitReversal, strComment, intDept, " +
                     "strCurrency, bitIsForeign, decExchange, decAmountF, strBankCurrency, decBankAmount, decBankExchange, blnForeignBank, strPaidBy, bitFromInvPaymt, strWHTaxCode, decWHAmt, bitPrinted) " +
-                    "VALUES (@SQPay, GETDATE(), @SQDate, @SQUser, @SQJournal, @SQCust, @SQCust, @SQSource, @SQAccount, @SQTotal, @SQDeposit, 0, 0, @SQComment, @SQDept, @SQCurrency, @SQForeign, @SQExchange, @SQTotalF, @SQBankCurrency, @SQBankAmount, @SQBankExchange, @SQBankForeign, @SQPaidBy, 0, @SQWHCode, @SQWHAmt, 0)",
+                    "VALUES (@SQPay, GETDATE(), @SQDate, @SQUser, @SQJournal, @SQCust, @SQSource, @SQAccount, @SQTotal, @SQDeposit, 0, 0, @SQComment, @SQDept, @SQCurrency, @SQForeign, @SQExchange, @SQTotalF, @SQBankCurrency, @SQBankAmount, @SQBankExchange, @SQBankForeign, @SQPaidBy, 0, @SQWHCode, @SQWHAmt, 0)",
                     new { SQPay = receipt.PayID, SQDate = receipt.DocumentDate, SQUser = receipt.PL_oCurrentUser, SQJournal = journalId, SQCust = receipt.CustNumber, SQSource = receipt.SourceDoc, SQAccount = receipt.Account, SQTotal = receipt.Total, SQDeposit = deposit,
                         SQComment = receipt.Comment, SQDept = department == 0 ? (int?)null : department, SQCurrency = string.IsNullOrEmpty(receipt.CustomerCurrencyCode) ? receipt.PL_HomeCurrencyCode : receipt.CustomerCurrencyCode, SQForeign = receipt.IsForeign,
                         SQExchange = receipt.CustExchangeRate == 0 ? 1 : receipt.CustExchangeRate, SQTotalF = receipt.IsForeign ? receipt.TotalARAmountF + receipt.TotalDepositsF : 0, SQBankCurrency = receipt.BankCurrency, SQBankAmount = receipt.BankAmount,

@@ -9,7 +9,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// <summary>
     /// Sales persons (tblSalesPersons) with their monthly targets (tblSalesPersonsT), files
     /// (tblSalesPersonsF) and commission scale (tblSalesPersonsCommission, by the person's uID);
-    /// items and customers may be left out of commission (bitExclCommission).
+    /// items (tblInv.bitExclCommission) and customers (tblCustomerExclCommission) may be left out of commission.
     /// </summary>
     public class SalesPersonsService : ServiceBase
     {
@@ -129,7 +129,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public IEnumerable<InvEntity> GetInventoryForSalesPerson() => Query<InvEntity>("SELECT strPartNumber AS PartNumber, strDesc AS [Desc], ISNULL(bitExclCommission, 0) AS IsExclCommission FROM tblInv ORDER BY strPartNumber");
 
-        public IEnumerable<CustomerEntity> GetCustomerForSalesPerson() => Query<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc, ISNULL(bitExclCommission, 0) AS IsExclCommission FROM tblCustomers ORDER BY strCustName");
+        public IEnumerable<CustomerEntity> GetCustomerForSalesPerson() => Query<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc, CAST(CASE WHEN strCustName IN (SELECT strCustName FROM tblCustomerExclCommission) THEN 1 ELSE 0 END AS bit) AS IsExclCommission FROM tblCustomers ORDER BY strCustName");
 
         public IEnumerable<SalesPersonsCommissionEntity> GetCommissionTargets(Guid ID)
         {
@@ -155,9 +155,10 @@ namespace Palladium.BusinessService.AccountsReceivable
         {
             using (var db = Open(true))
             {
-                db.Execute("UPDATE tblCustomers SET bitExclCommission = 1");
+                db.Execute("DELETE FROM tblCustomerExclCommission");
+                db.Execute("INSERT INTO tblCustomerExclCommission (strCustName) SELECT strCustName FROM tblCustomers");
                 foreach (var customer in IncludedCustomers ?? new List<CustomerEntity>())
-                    db.Execute("UPDATE tblCustomers SET bitExclCommission = 0 WHERE strCustName = @SQCust", new { SQCust = customer.CustomerName });
+                    db.Execute("DELETE FROM tblCustomerExclCommission WHERE strCustName = @SQCust", new { SQCust = customer.CustomerName });
                 db.Commit();
             }
             return Success;
@@ -175,8 +176,8 @@ namespace Palladium.BusinessService.AccountsReceivable
             using (var db = Open())
             {
                 var rows = db.Query<SPCommissionReport>("SELECT I.strSalesName AS SalesPersonName, I.strInvDocID AS InvDocID, I.strCustName AS Customer, I.dteJournalDate AS JournalDate, SUM(D.decLineTotExc) AS Revenue, " +
-                    "CAST(SUM(D.decLineTotExc - ISNULL(D.decCOGS, 0)) AS nvarchar(30)) AS GrossGP, CAST(SUM(CASE WHEN ISNULL(V.bitExclCommission, 0) = 0 AND ISNULL(C.bitExclCommission, 0) = 0 THEN D.decLineTotExc ELSE 0 END) AS nvarchar(30)) AS Commissionable " +
-                    "FROM tblInvoiceDoc I JOIN tblInvoiceDocDT D ON D.strInvDocID = I.strInvDocID LEFT JOIN tblInv V ON V.strPartNumber = D.strPartNumber LEFT JOIN tblCustomers C ON C.strCustName = I.strCustName " +
+                    "CAST(SUM(D.decLineTotExc - ISNULL(D.decCOGS, 0)) AS nvarchar(30)) AS GrossGP, CAST(SUM(CASE WHEN ISNULL(V.bitExclCommission, 0) = 0 AND C.strCustName IS NULL THEN D.decLineTotExc ELSE 0 END) AS nvarchar(30)) AS Commissionable " +
+                    "FROM tblInvoiceDoc I JOIN tblInvoiceDocDT D ON D.strInvDocID = I.strInvDocID LEFT JOIN tblInv V ON V.strPartNumber = D.strPartNumber LEFT JOIN tblCustomerExclCommission C ON C.strCustName = I.strCustName " +
                     "WHERE I.dteJournalDate BETWEEN @SQStart AND @SQEnd GROUP BY I.strSalesName, I.strInvDocID, I.strCustName, I.dteJournalDate ORDER BY I.strSalesName, I.strInvDocID",
                     new { SQStart = filter.SQStart, SQEnd = filter.SQEnd });
                 rows = rows.Where(r => names.Count == 0 || names.Contains(r.SalesPersonName)).ToList();

@@ -457,10 +457,10 @@ namespace Palladium.BusinessService.AccountsReceivable
             return Success;
         }
 
-        /// <summary>Orders taking receipts: the customers' open orders are marked so receipts can be put on them.</summary>
+        /// <summary>Switches the company option that lets receipts be put on sales orders on (tblCoOpts.bitARReceiptsOnSalesOrder).</summary>
         public string UpdateReceiptOnSalesOrder()
         {
-            Execute("UPDATE tblCustTrans SET intDocType = 1 WHERE strOrdDocID IS NOT NULL AND strInvDocID IS NULL AND intDocType IS NULL");
+            Execute("UPDATE tblCoOpts SET bitARReceiptsOnSalesOrder = 1");
             return Success;
         }
 

@@ -207,8 +207,8 @@ namespace Palladium.BusinessService.AccountsReceivable
                     SQDelMethod = sales.SelectedDeliveryMethod, SQDelCost = sales.DeliveryCost, SQWeight = sales.TotalWeight });
 
             long trans = db.Scalar<long>("SELECT ISNULL(MAX(lngCustTrID), 0) + 1 FROM tblCustTrans");
-            db.Execute("INSERT INTO tblCustTrans (lngCustTrID, strCustID, strCustName, dteSystemDate, dteJournalDate, strUserName, strInvDocID, strInvDepNumber, strOrdDocID, intTransType, decInvAmount, decInvAmountF, strCurrency, bitIsForeign, decExchange, bitSettled, decDiscAvail, dteDueDate) " +
-                "VALUES (@SQTrans, @SQCust, @SQCust, GETDATE(), @SQDate, @SQUser, @SQDoc, @SQReference, @SQOrder, @SQType, @SQTotal, @SQTotalF, @SQCurrency, @SQForeign, @SQExchange, 0, 0, @SQDue)",
+            db.Execute("INSERT INTO tblCustTrans (lngCustTrID, strCustName, dteSystemDate, dteJournalDate, strUserName, strInvDocID, strInvDepNumber, strOrdDocID, intTransType, decInvAmount, decInvAmountF, strCurrency, bitIsForeign, decExchange, bitSettled, decDiscAvail, dteDueDate) " +
+                "VALUES (@SQTrans, @SQCust, GETDATE(), @SQDate, @SQUser, @SQDoc, @SQReference, @SQOrder, @SQType, @SQTotal, @SQTotalF, @SQCurrency, @SQForeign, @SQExchange, 0, 0, @SQDue)",
                 new { SQTrans = trans, SQCust = sales.CustName, SQDate = date, SQUser = sales.UserName, SQDoc = sales.DocumentNumber, SQReference = sales.Reference, SQOrder = sales.ExistingSoNumber,
                     SQType = credit ? (int)mEnums.PL_CustTransType.CRNOTE : (int)mEnums.PL_CustTransType.Invoice, SQTotal = total, SQTotalF = sales.IsForeign ? (credit ? -sales.Total : sales.Total) : 0,
                     SQCurrency = string.IsNullOrEmpty(sales.CustomerCurrencyCode) ? sales.PL_HomeCurrencyCode : sales.CustomerCurrencyCode, SQForeign = sales.IsForeign, SQExchange = rate, SQDue = sales.DueDate == DateTime.MinValue ? date : sales.DueDate });
@@ -239,8 +239,8 @@ namespace Palladium.BusinessService.AccountsReceivable
             journal.Add(receivable, Math.Abs(amount), amount >= 0, sales.DocumentNumber, dept);
             long journalId = journal.Post();
             long pay = db.Scalar<long>("SELECT ISNULL(MAX(lngCustPayID), 0) + 1 FROM tblCustPay");
-            db.Execute("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustID, strCustName, strSource, intBankAcct, decAmount, decDeposit, bitReversed, bitReversal, strPaidBy, bitFromInvPaymt, bitPrinted) " +
-                "VALUES (@SQPay, GETDATE(), @SQDate, @SQUser, @SQJournal, @SQCust, @SQCust, @SQDoc, @SQAccount, @SQTotal, 0, 0, 0, @SQPaidBy, 1, 0)",
+            db.Execute("INSERT INTO tblCustPay (lngCustPayID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, strSource, intBankAcct, decAmount, decDeposit, bitReversed, bitReversal, strPaidBy, bitFromInvPaymt, bitPrinted) " +
+                "VALUES (@SQPay, GETDATE(), @SQDate, @SQUser, @SQJournal, @SQCust, @SQDoc, @SQAccount, @SQTotal, 0, 0, 0, @SQPaidBy, 1, 0)",
                 new { SQPay = pay, SQDate = date, SQUser = sales.UserName, SQJournal = journalId, SQCust = sales.CustName, SQDoc = sales.DocumentNumber, SQAccount = account, SQTotal = amount, SQPaidBy = tender });
             db.Execute("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, lngCustPayID, decAmount, intTransType, decAmtOwingAtTime, bitReversed, decAmountF, bitIsForeign) VALUES (@SQDate, @SQTrans, @SQPay, @SQAmount, @SQType, @SQTotal, 0, 0, 0)",
                 new { SQDate = date, SQTrans = trans, SQPay = pay, SQAmount = -amount, SQType = (int)mEnums.PL_CustTransDTType.Payment, SQTotal = amount });

@@ -25,10 +25,10 @@ namespace Palladium.BusinessService.ControlPanel
         }
     }
 
-    /// <summary>Payment terms for the term picker (tblTerms).</summary>
+    /// <summary>Payment terms for the term picker (tblTerms), with where each may be used as text.</summary>
     public class TermPickerService : ServiceBase
     {
-        public IEnumerable<TermPickerEntity> GetAllTerms() => Query<TermPickerEntity>("SELECT strTerm, intAllowedIn FROM tblTerms ORDER BY strTerm");
+        public IEnumerable<TermPickerEntity> GetAllTerms() => Query<TermPickerEntity>("SELECT strTerm, CASE intAllowedIn WHEN 0 THEN 'Receivables' WHEN 1 THEN 'Payables' ELSE 'Receivables / Payables' END AS AllowedIn FROM tblTerms ORDER BY strTerm");
     }
 
     /// <summary>Assets exported to and imported from a sheet (tblAssets).</summary>

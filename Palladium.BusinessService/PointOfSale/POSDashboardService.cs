@@ -255,11 +255,11 @@ namespace Palladium.BusinessService.PointOfSale
 
         public string RecordCustomerTPIN(string customerNumber, string customerTPIN)
         {
-            Execute("UPDATE tblCustomers SET strCustomerTPIN = @SQPin WHERE strCustName = @SQCust", new { SQPin = customerTPIN, SQCust = customerNumber });
+            Execute("UPDATE tblCustomers SET strVAT = @SQPin WHERE strCustName = @SQCust", new { SQPin = customerTPIN, SQCust = customerNumber });
             return Success;
         }
 
-        public string GetCustomerTPIN(string customerNumber) => Scalar<string>("SELECT strCustomerTPIN FROM tblCustomers WHERE strCustName = @SQCust", new { SQCust = customerNumber });
+        public string GetCustomerTPIN(string customerNumber) => Scalar<string>("SELECT strVAT FROM tblCustomers WHERE strCustName = @SQCust", new { SQCust = customerNumber });
 
         /// <summary>The program version the terminal runs (its services' major version).</summary>
         public int GetProductVersion() => typeof(POSDashboardService).Assembly.GetName().Version.Major;

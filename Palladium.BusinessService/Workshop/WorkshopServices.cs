@@ -17,10 +17,10 @@ namespace Palladium.BusinessService
             return Query<ServiceableItemTypeOptFieldsEntity>("SELECT * FROM tblWSServiceableItemTypeOptFields WHERE ServiceableItemTypeId = @SQId ORDER BY DisplayOrder, FieldId", new { SQId = serviceableItemId });
         }
 
-        /// <summary>The number the next serviceable item gets (one past tblLastIDs.lngSINumber).</summary>
+        /// <summary>The number the next serviceable item gets (one past tblWSLastIDs.lngSINumber).</summary>
         public LastIDEntity GetNextServiceableItemNumber()
         {
-            return new LastIDEntity { SINumber = (Scalar<long>("SELECT ISNULL(MAX(lngSINumber), 0) FROM tblLastIDs") + 1).ToString() };
+            return new LastIDEntity { SINumber = (Scalar<long>("SELECT ISNULL(MAX(lngSINumber), 0) FROM tblWSLastIDs") + 1).ToString() };
         }
     }
 
@@ -231,7 +231,7 @@ namespace Palladium.BusinessService.Workshop
 {
     /// <summary>
     /// Serviceable items (tblWSServiceableItems), the values of their type's optional fields and
-    /// their pictures; a new item takes the next number of tblLastIDs.lngSINumber.
+    /// their pictures; a new item takes the next number of tblWSLastIDs.lngSINumber.
     /// </summary>
     public class ServiceableItemsService : ServiceBase
     {
@@ -261,8 +261,8 @@ namespace Palladium.BusinessService.Workshop
                     fields["CreatedBy"] = currentUser;
                     fields["CreatedDate"] = fields["CreatedDate"] ?? DateTime.Now;
                     db.Execute("INSERT INTO tblWSServiceableItems (" + ItemColumns + ") VALUES (@" + ItemColumns.Replace(", ", ", @") + ")", fields);
-                    if (db.Execute("UPDATE tblLastIDs SET lngSINumber = ISNULL(lngSINumber, 0) + 1") == 0)
-                        db.Execute("INSERT INTO tblLastIDs (lngSINumber) VALUES (1)");
+                    if (db.Execute("UPDATE tblWSLastIDs SET lngSINumber = ISNULL(lngSINumber, 0) + 1") == 0)
+                        db.Execute("INSERT INTO tblWSLastIDs (lngSINumber) VALUES (1)");
                 }
                 db.Execute("DELETE FROM tblWSServiceableItemOptFieldValues WHERE ServiceableItemCode = @SQCode", new { SQCode = code });
                 foreach (var field in serviceableItemOptFieldDetailsEntity ?? new ObservableCollection<ServiceableItemTypeOptFieldsEntity>())

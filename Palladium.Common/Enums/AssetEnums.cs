@@ -21,6 +21,7 @@ namespace Palladium.Common.Enums
 
         public enum AssetDisposalFilter
         {
+            [Description("Not Disposed")]
             NotDisposed = 0,
             All = 1,
             Disposed = 2,

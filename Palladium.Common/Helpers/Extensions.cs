@@ -18,6 +18,9 @@ namespace Palladium.Common.Helpers
 
         public static string ConvertToUniversalDateFormat(this System.DateTime? date) => CommonFunctions.ConvertToUniversalDateFormat(date);
 
+        /// <summary>The cell number with its digits only (CommonFunctions.StripCharsFromNumber).</summary>
+        public static string StripCharsFromNumber(this string number) => CommonFunctions.StripCharsFromNumber(number);
+
         /// <summary>The table's rows as a list of T (CommonFunctions.ConvertTo); the import screens call it on the sheet read.</summary>
         public static System.Collections.Generic.List<T> ConvertTo<T>(this System.Data.DataTable table, bool trimColumnNames, bool skipBlankRows) where T : new() => CommonFunctions.ConvertTo<T>(table, trimColumnNames, skipBlankRows);
 

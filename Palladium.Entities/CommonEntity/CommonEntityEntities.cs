@@ -125,10 +125,10 @@ namespace Palladium.Entities.CommonEntity
     {
         private string _invoiceDocID;
         public string InvoiceDocID { get => _invoiceDocID; set => Set(ref _invoiceDocID, value); }
-        private string _eFTType;
-        public string EFTType { get => _eFTType; set => Set(ref _eFTType, value); }
-        private int _moduleType;
-        public int ModuleType { get => _moduleType; set => Set(ref _moduleType, value); }
+        private EFTTransactionType _eFTType;
+        public EFTTransactionType EFTType { get => _eFTType; set => Set(ref _eFTType, value); }
+        private EFTTransactionModuleType _moduleType;
+        public EFTTransactionModuleType ModuleType { get => _moduleType; set => Set(ref _moduleType, value); }
         private string _requestData;
         public string RequestData { get => _requestData; set => Set(ref _requestData, value); }
         private string _responseData;

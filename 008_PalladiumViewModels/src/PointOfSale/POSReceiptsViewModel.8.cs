@@ -24,7 +24,6 @@ using PopupEditEvents = DevExpress.Xpf.Grid.EditFormShowingEventArgs;
 using AutoNum = Palladium.Common.Helpers.CommonFunctions;
 using mSys = NorreLio.Palladium.Common.Settings.mSysFunctions;
 using mSysVars = NorreLio.Palladium.Common.Settings.mSysVariables;
-using QueueFileMode = NorreLio.Palladium.Common.Settings.mEnums.PL_QueueFileMode;
 
 /// <summary>
 /// The point of sale view model.

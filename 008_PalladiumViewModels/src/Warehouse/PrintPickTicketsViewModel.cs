@@ -24,7 +24,6 @@ using MessageBox = System.Windows.Forms.MessageBox;
 using Palladium.Common.Enums;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Warehouse;
-using IndMin = Palladium.ViewModels.HelperClasses.Screens.fWHRecSrch.IndMin;
 using Visibility = System.Windows.Visibility;
 using GrapeCity.ActiveReports.Document;
 

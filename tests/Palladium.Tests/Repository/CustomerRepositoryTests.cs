@@ -60,7 +60,7 @@ namespace Palladium.Tests.Repository
         public async Task CustomerWithTransactionsIsNotDeletedAndTheNextNumberCountsOn()
         {
             Run("INSERT INTO tblCustomers (strCustName) VALUES ('CU001'); INSERT INTO tblCustomers (strCustName) VALUES ('CU007');" +
-                "INSERT INTO tblCustTrans (lngCustTrID, strCustID, decInvAmount) VALUES (1, 'CU007', 10)");
+                "INSERT INTO tblCustTrans (lngCustTrID, strCustName, decInvAmount) VALUES (1, 'CU007', 10)");
             var db = new CustomerDB();
 
             await Assert.ThrowsAsync<InvalidOperationException>(() => db.DeleteCustomer("CU007"));

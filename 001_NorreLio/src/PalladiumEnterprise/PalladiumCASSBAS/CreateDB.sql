@@ -46,6 +46,7 @@ GO
 -- Tables
 -- ===========================================================================================
 
+-- In the order of clUsers' positional INSERT (465 values); the rights after it, which clUsers reads by name, are computed.
 CREATE TABLE [dbo].[tblUsers] (
     [strUserName] nvarchar(100) NOT NULL,
     [strName] nvarchar(255) NULL,
@@ -512,57 +513,56 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnOverBudgetReq] bit NULL DEFAULT 0,
     [blnNonBudgetReq] bit NULL DEFAULT 0,
     [blnMFBOMItemCostsOnReport] bit NULL DEFAULT 0,
-    [blnWSWorkshop] AS CAST(NULL AS bit),
-    [blnWSBrowser] AS CAST(NULL AS bit),
-    [blnWSInvoice] AS CAST(NULL AS bit),
-    [blnWSInvoiceAdjAllowed] AS CAST(NULL AS bit),
-    [blnWSPrintPreview] AS CAST(NULL AS bit),
-    [blnWSProcessJob] AS CAST(NULL AS bit),
-    [blnWSProcessJobRemove] AS CAST(NULL AS bit),
-    [blnWSProcessJobAdjAllowed] AS CAST(NULL AS bit),
-    [blnWSQuote] AS CAST(NULL AS bit),
-    [blnWSQuoteRemove] AS CAST(NULL AS bit),
-    [blnWSQuoteAdjAllowed] AS CAST(NULL AS bit),
-    [blnWSCreditNote] AS CAST(NULL AS bit),
-    [blnWSCNChangesAllowed] AS CAST(NULL AS bit),
-    [blnWSCNAdjAllowed] AS CAST(NULL AS bit),
-    [blnWSCreditRequest] AS CAST(NULL AS bit),
-    [blnWSCreditRequestsRemove] AS CAST(NULL AS bit),
-    [blnWSCRAdjAllowed] AS CAST(NULL AS bit),
-    [blnWSAllowCreditNotesAndRequestItems] AS CAST(NULL AS bit),
-    [blnWSReceipts] AS CAST(NULL AS bit),
-    [blnWSReceiptsReversal] AS CAST(NULL AS bit),
-    [blnWSServiceableItem] AS CAST(NULL AS bit),
-    [blnWSServiceableItemType] AS CAST(NULL AS bit),
-    [blnWSJobTemplate] AS CAST(NULL AS bit),
-    [blnWSSetupTechnician] AS CAST(NULL AS bit),
-    [blnWSSchedule] AS CAST(NULL AS bit),
-    [blnWSInventoryIssue] AS CAST(NULL AS bit),
-    [blnworkshop0] AS CAST(NULL AS bit),
-    [blnWSTran] AS CAST(NULL AS bit),
-    [blnWSWorkInProgress] AS CAST(NULL AS bit),
-    [blnWSJobProfitability] AS CAST(NULL AS bit),
-    [blnWSResourceUsage] AS CAST(NULL AS bit),
-    [blnWSJobCostVariance] AS CAST(NULL AS bit),
-    [blnWSLists] AS CAST(NULL AS bit),
-    [blnWSJobTemplateList] AS CAST(NULL AS bit),
-    [blnWSServiceHistory] AS CAST(NULL AS bit),
-    [blnPOSTerminalSetup] AS CAST(NULL AS bit),
-    [blnPOSProfileMenu] AS CAST(NULL AS bit),
-    [blnPOSTerminalSetupList] AS CAST(NULL AS bit),
-    [blnARLayby] AS CAST(NULL AS bit),
-    [blnARChangeCustOnLB] AS CAST(NULL AS bit),
-    [blnARLaybyRemove] AS CAST(NULL AS bit),
-    [blnARLBAdjAllowed] AS CAST(NULL AS bit),
-    [blnARCreditBlockLB] AS CAST(NULL AS bit),
-    [blnPOSFormsSetup] AS CAST(NULL AS bit),
-    [blnPOSSync] AS CAST(NULL AS bit),
-    [blnPOSReinstallStoredProcedures] AS CAST(NULL AS bit),
-    [blnESDSetupRegistration] AS CAST(NULL AS bit),
-    [blnWRShipment] AS CAST(NULL AS bit),
-    [bitIsEditComponentCost] AS CAST(NULL AS bit),
-    [blnPOSDrawerGroups] AS CAST(NULL AS bit),
-    CONSTRAINT [PK_tblUsers] PRIMARY KEY ([strUserName])
+    [blnWSWorkshop] AS (CAST(NULL AS bit)),
+    [blnWSBrowser] AS (CAST(NULL AS bit)),
+    [blnWSInvoice] AS (CAST(NULL AS bit)),
+    [blnWSInvoiceAdjAllowed] AS (CAST(NULL AS bit)),
+    [blnWSPrintPreview] AS (CAST(NULL AS bit)),
+    [blnWSProcessJob] AS (CAST(NULL AS bit)),
+    [blnWSProcessJobRemove] AS (CAST(NULL AS bit)),
+    [blnWSProcessJobAdjAllowed] AS (CAST(NULL AS bit)),
+    [blnWSQuote] AS (CAST(NULL AS bit)),
+    [blnWSQuoteRemove] AS (CAST(NULL AS bit)),
+    [blnWSQuoteAdjAllowed] AS (CAST(NULL AS bit)),
+    [blnWSCreditNote] AS (CAST(NULL AS bit)),
+    [blnWSCNChangesAllowed] AS (CAST(NULL AS bit)),
+    [blnWSCNAdjAllowed] AS (CAST(NULL AS bit)),
+    [blnWSCreditRequest] AS (CAST(NULL AS bit)),
+    [blnWSCreditRequestsRemove] AS (CAST(NULL AS bit)),
+    [blnWSCRAdjAllowed] AS (CAST(NULL AS bit)),
+    [blnWSAllowCreditNotesAndRequestItems] AS (CAST(NULL AS bit)),
+    [blnWSReceipts] AS (CAST(NULL AS bit)),
+    [blnWSReceiptsReversal] AS (CAST(NULL AS bit)),
+    [blnWSServiceableItem] AS (CAST(NULL AS bit)),
+    [blnWSServiceableItemType] AS (CAST(NULL AS bit)),
+    [blnWSJobTemplate] AS (CAST(NULL AS bit)),
+    [blnWSSetupTechnician] AS (CAST(NULL AS bit)),
+    [blnWSSchedule] AS (CAST(NULL AS bit)),
+    [blnWSInventoryIssue] AS (CAST(NULL AS bit)),
+    [blnworkshop0] AS (CAST(NULL AS bit)),
+    [blnWSTran] AS (CAST(NULL AS bit)),
+    [blnWSWorkInProgress] AS (CAST(NULL AS bit)),
+    [blnWSJobProfitability] AS (CAST(NULL AS bit)),
+    [blnWSResourceUsage] AS (CAST(NULL AS bit)),
+    [blnWSJobCostVariance] AS (CAST(NULL AS bit)),
+    [blnWSLists] AS (CAST(NULL AS bit)),
+    [blnWSJobTemplateList] AS (CAST(NULL AS bit)),
+    [blnWSServiceHistory] AS (CAST(NULL AS bit)),
+    [blnPOSTerminalSetup] AS (CAST(NULL AS bit)),
+    [blnPOSProfileMenu] AS (CAST(NULL AS bit)),
+    [blnPOSTerminalSetupList] AS (CAST(NULL AS bit)),
+    [blnARLayby] AS (CAST(NULL AS bit)),
+    [blnARChangeCustOnLB] AS (CAST(NULL AS bit)),
+    [blnARLaybyRemove] AS (CAST(NULL AS bit)),
+    [blnARLBAdjAllowed] AS (CAST(NULL AS bit)),
+    [blnARCreditBlockLB] AS (CAST(NULL AS bit)),
+    [blnPOSFormsSetup] AS (CAST(NULL AS bit)),
+    [blnPOSSync] AS (CAST(NULL AS bit)),
+    [blnPOSReinstallStoredProcedures] AS (CAST(NULL AS bit)),
+    [blnESDSetupRegistration] AS (CAST(NULL AS bit)),
+    [blnWRShipment] AS (CAST(NULL AS bit)),
+    [bitIsEditComponentCost] AS (CAST(NULL AS bit)),
+    [blnPOSDrawerGroups] AS (CAST(NULL AS bit))
 )
 GO
 
@@ -701,263 +701,286 @@ CREATE TABLE [dbo].[tblCoOptsN] (
 )
 GO
 
+-- In the order of frmCompanyOptions' positional INSERT (261 values); the options it cannot fill, which other forms read, follow as computed columns.
 CREATE TABLE [dbo].[tblCoOpts] (
-    [bitActivateProcessingDocument] bit NULL DEFAULT 0,
-    [bitAddSignature] bit NULL DEFAULT 0,
-    [bitAirAllowDocumentCrediting] bit NULL DEFAULT 0,
-    [bitAllowBin] bit NULL DEFAULT 0,
-    [bitAllowControlAccAP] bit NULL DEFAULT 0,
-    [bitAllowControlAccAR] bit NULL DEFAULT 0,
-    [bitAPDefDept] bit NULL DEFAULT 0,
-    [bitAPPmtRequiresApprovals] bit NULL DEFAULT 0,
-    [bitAPToMDaP] bit NULL DEFAULT 0,
-    [bitARAllowProcessTotal] bit NULL DEFAULT 0,
-    [bitARAutoPrintInv] bit NULL DEFAULT 0,
-    [bitARClearDocs] bit NULL DEFAULT 0,
-    [bitARCompoundedInt] bit NULL DEFAULT 0,
-    [bitARDefDept] bit NULL DEFAULT 0,
-    [bitARDefSP] bit NULL DEFAULT 0,
-    [bitARDelAdvSO] bit NULL DEFAULT 0,
-    [bitARDeliveryAdvice] bit NULL DEFAULT 0,
-    [bitARIncludeOpenOrdersInCreditLimit] bit NULL DEFAULT 0,
-    [bitARReceiptsOnSalesOrder] bit NULL DEFAULT 0,
-    [bitARSalesPersonLevel] bit NULL DEFAULT 0,
-    [bitARShowPricesDAPrint] bit NULL DEFAULT 0,
-    [bitARShowPricesDAProcess] bit NULL DEFAULT 0,
-    [bitARSplitPmtOnCOD] bit NULL DEFAULT 0,
-    [bitAutoApplyCreditNotes] bit NULL DEFAULT 0,
-    [bitAutoInvokeDA] bit NULL DEFAULT 0,
-    [bitAutoSMSInv] bit NULL DEFAULT 0,
-    [bitAutoSMSSO] bit NULL DEFAULT 0,
-    [bitBlockOnOverdueORDConvert] bit NULL DEFAULT 0,
-    [bitBlockOrigInvReprint] bit NULL DEFAULT 0,
-    [bitBlockOrigReceiptReprint] bit NULL DEFAULT 0,
-    [bitBranchTransferDefaultMethod] bit NULL DEFAULT 0,
-    [bitCenterBM] bit NULL DEFAULT 0,
-    [bitCentersStockCount] bit NULL DEFAULT 0,
-    [bitCreditRequestActive] bit NULL DEFAULT 0,
-    [bitCurrencyHasDecimal] bit NULL DEFAULT 0,
-    [bitCustStockCodes] bit NULL DEFAULT 0,
-    [bitDisableAirtime] bit NULL DEFAULT 0,
-    [bitDSAutoPrintInv] bit NULL DEFAULT 0,
-    [bitDSValidateDailySales] bit NULL DEFAULT 0,
-    [bitESDEanbled] bit NULL DEFAULT 0,
-    [bitHighPriority] bit NULL DEFAULT 0,
-    [bitInvAdjustWHTransferCost] bit NULL DEFAULT 0,
-    [bitInvEmpLevel] bit NULL DEFAULT 0,
-    [bitInvLotsOverUnder] bit NULL DEFAULT 0,
-    [bitInvPay] bit NULL DEFAULT 0,
-    [bitInvRec] bit NULL DEFAULT 0,
-    [bitInvSessOnly] bit NULL DEFAULT 0,
-    [bitIREmpMandatory] bit NULL DEFAULT 0,
-    [bitIREnforceSecurity] bit NULL DEFAULT 0,
-    [bitIRIssueToInvoice] bit NULL DEFAULT 0,
-    [bitIRNonBudgetApproval] bit NULL DEFAULT 0,
-    [bitIsCreditNoteApprovalsActivated] bit NULL DEFAULT 0,
-    [bitIsCustAttchEmailPassword] bit NULL DEFAULT 0,
-    [bitIsGeneralLedgerJournalApprovalsActivated] bit NULL DEFAULT 0,
-    [bitIsVendAttchEmailPassword] bit NULL DEFAULT 0,
-    [bitItemNumConvActive] bit NULL DEFAULT 0,
-    [bitJELinked] bit NULL DEFAULT 0,
-    [bitManOverUnder] bit NULL DEFAULT 0,
-    [bitManPromtekRead] bit NULL DEFAULT 0,
-    [bitManScaleRead] bit NULL DEFAULT 0,
-    [bitManStandardCost] bit NULL DEFAULT 0,
-    [bitNegInv] bit NULL DEFAULT 0,
-    [bitNegInvMovingAvg] bit NULL DEFAULT 0,
-    [bitNonIntegrated] bit NULL DEFAULT 0,
-    [bitOAuthEnable] bit NULL DEFAULT 0,
-    [bitOverCreditLimitConvert] bit NULL DEFAULT 0,
-    [bitPCAllocPerc] bit NULL DEFAULT 0,
-    [bitPCInvAdj] bit NULL DEFAULT 0,
-    [bitPCInvIssReq] bit NULL DEFAULT 0,
-    [bitPCJournal] bit NULL DEFAULT 0,
-    [bitPCRecPayJnl] bit NULL DEFAULT 0,
-    [bitPCSales] bit NULL DEFAULT 0,
-    [bitPOSEnableUDF] bit NULL DEFAULT 0,
-    [bitPOSEnableUpsell] bit NULL DEFAULT 0,
-    [bitProjBM] bit NULL DEFAULT 0,
-    [bitProjDelAdvice] bit NULL DEFAULT 0,
-    [bitProjInvAdj] bit NULL DEFAULT 0,
-    [bitProjInvIntReq] bit NULL DEFAULT 0,
-    [bitProjInvIssReq] bit NULL DEFAULT 0,
-    [bitProjInvRepack] bit NULL DEFAULT 0,
-    [bitProjJournal] bit NULL DEFAULT 0,
-    [bitProjMan] bit NULL DEFAULT 0,
-    [bitProjRecPayJnl] bit NULL DEFAULT 0,
-    [bitProjSales] bit NULL DEFAULT 0,
-    [bitPurchCostVar] bit NULL DEFAULT 0,
-    [bitQSUseMarkup] bit NULL DEFAULT 0,
     [bitReadReceipt] bit NULL DEFAULT 0,
+    [bitHighPriority] bit NULL DEFAULT 0,
     [bitSendDirect] bit NULL DEFAULT 0,
-    [bitSendOutlook] bit NULL DEFAULT 0,
-    [bitSessionFuture] bit NULL DEFAULT 0,
-    [bitSMSAuto] bit NULL DEFAULT 0,
-    [bitSMTPAuth] bit NULL DEFAULT 0,
-    [bitSMTPRequireSSL] bit NULL DEFAULT 0,
-    [bitSortInvDesc] bit NULL DEFAULT 0,
-    [bitStockTakeMethod] bit NULL DEFAULT 0,
-    [bitTrackBudgetsonPurchaseRequisitions] bit NULL DEFAULT 0,
-    [bitTransFuture] bit NULL DEFAULT 0,
-    [bitUDFinCat] bit NULL DEFAULT 0,
-    [bitUseCredit] bit NULL DEFAULT 0,
-    [bitWarnPurchOver] bit NULL DEFAULT 0,
-    [bitWHAutoAssignPT] bit NULL DEFAULT 0,
-    [bitWHAutoIssuePT] bit NULL DEFAULT 0,
-    [bitWHAutoPrintPT] bit NULL DEFAULT 0,
-    [bitWHRecSerialLotNum] bit NULL DEFAULT 0,
-    [bitWithholdingTaxAP] bit NULL DEFAULT 0,
-    [bitWithholdingTaxAR] bit NULL DEFAULT 0,
-    [blnARRequestVAT] bit NULL DEFAULT 0,
-    [blnIRApprovalsDocLimitEnable] bit NULL DEFAULT 0,
-    [blnIRApprovalsEmpLimitEnable] bit NULL DEFAULT 0,
-    [blnIRApprovalsEnable] bit NULL DEFAULT 0,
-    [blnPOApprovalsDocLimitEnable] bit NULL DEFAULT 0,
-    [blnPOApprovalsEnable] bit NULL DEFAULT 0,
-    [blnPOApprovalsVenLimitEnable] bit NULL DEFAULT 0,
-    [blnPROApprovalsPO] bit NULL DEFAULT 0,
-    [blnPROApprovalsPR] bit NULL DEFAULT 0,
-    [blnUsePOApprovals] bit NULL DEFAULT 0,
-    [decARMinValueForVAT] decimal(19,4) NULL DEFAULT 0,
-    [decCreditAmt] decimal(19,4) NULL DEFAULT 0,
-    [decCreditBlockSILimit] decimal(19,4) NULL DEFAULT 0,
-    [decCreditBlockSOLimit] decimal(19,4) NULL DEFAULT 0,
-    [decDimensionFactor] decimal(19,4) NULL DEFAULT 0,
-    [decIRDefaultDocLimit] decimal(19,4) NULL DEFAULT 0,
-    [decIRDefaultEmpLimit] decimal(19,4) NULL DEFAULT 0,
-    [decPODefaultDocLimit] decimal(19,4) NULL DEFAULT 0,
-    [decPODefaultVenLimit] decimal(19,4) NULL DEFAULT 0,
-    [decQSPct] decimal(19,4) NULL DEFAULT 0,
-    [decRecIntRate] decimal(19,4) NULL DEFAULT 0,
-    [decWarnPurchOverPerc] decimal(19,4) NULL DEFAULT 0,
-    [intAccrualProcess] int NULL,
-    [intAirProvider] int NULL,
-    [intAPAuthReq] int NULL,
-    [intAPCreateReturn] int NULL,
-    [intAppPassword] int NULL,
-    [intAPRefReq] int NULL,
-    [intARAuthReq] int NULL,
-    [intARConfirmDelDtOnSaleDoc] int NULL,
-    [intARCreateReturn] int NULL,
-    [intBlockOnOverdueINV] int NULL,
-    [intBlockOnOverdueORD] int NULL,
-    [intCapexBudgetForDept] int NULL,
-    [intCashStatus] int NULL,
-    [intCNReasonReq] int NULL,
-    [intDefUpdateBank] int NULL,
-    [intDepreciationCalculationMethod] int NULL,
-    [intGLMode] nvarchar(50) NULL,
-    [intGLRPJDepartmentReq] nvarchar(50) NULL,
-    [intGPCalcInvLevel] int NULL,
-    [intGPCalcLPP] int NULL,
-    [intManAuthReq] int NULL,
-    [intOverCreditLimit] int NULL,
-    [intPayCodeConSeg1CharCount] int NULL,
-    [intPayCodeConSeg2CharCount] int NULL,
-    [intPayCodeConvention] int NULL,
-    [intPayPeriod1] int NULL,
-    [intPayPeriod2] int NULL,
-    [intPayPeriod3] int NULL,
-    [intPDepartmentReq] int NULL,
-    [intPOSAuthReq] int NULL,
-    [intProcessDocs] int NULL,
-    [intRDepartmentReq] int NULL,
-    [intRecCodeConSeg1CharCount] int NULL,
-    [intRecCodeConSeg2CharCount] int NULL,
-    [intRecCodeConvention] int NULL,
     [intRecPeriod1] int NULL,
     [intRecPeriod2] int NULL,
     [intRecPeriod3] int NULL,
-    [intRefChk] int NULL,
-    [intRefReq] int NULL,
-    [intReportTimeout] int NULL,
-    [intReportTimeoutVPN] int NULL,
+    [intPayPeriod1] int NULL,
+    [intPayPeriod2] int NULL,
+    [intPayPeriod3] int NULL,
+    [strAutoINV] nvarchar(100) NULL,
+    [strAutoSO] nvarchar(100) NULL,
+    [strAutoQU] nvarchar(100) NULL,
+    [strAutoPI] nvarchar(100) NULL,
+    [strAutoPO] nvarchar(100) NULL,
     [intReqPay] int NULL,
     [intReqRec] int NULL,
-    [intSalesAccrualProcess] int NULL,
-    [intSalesPersonReq] int NULL,
-    [intSMTPPort] int NULL,
-    [intSOUnavailable] int NULL,
-    [intSpellMode] int NULL,
-    [intUserTrackingActivate] int NULL,
-    [intWHOverPicking] int NULL,
-    [strAirKey] nvarchar(100) NULL,
-    [strAirPassword] nvarchar(100) NULL,
-    [strAirURL] nvarchar(100) NULL,
-    [strAirUsername] nvarchar(100) NULL,
-    [strAppPassword] nvarchar(100) NULL,
-    [strAutoINV] nvarchar(100) NULL,
-    [strAutoQU] nvarchar(100) NULL,
-    [strAutoRQ] nvarchar(100) NULL,
-    [strAutoSMSInv] nvarchar(100) NULL,
-    [strAutoSMSQu] nvarchar(100) NULL,
-    [strAutoSMSSO] nvarchar(100) NULL,
-    [strAutoSO] nvarchar(100) NULL,
-    [strClientID] nvarchar(100) NULL,
-    [strClientSecret] nvarchar(100) NULL,
-    [strCompCode] nvarchar(100) NULL,
-    [strDimUnitOfMeasure] nvarchar(100) NULL,
-    [strEmailFrom] nvarchar(255) NULL,
-    [strESDCountry] nvarchar(100) NULL,
-    [strManPromtekBinLoc] nvarchar(100) NULL,
-    [strManPromtekLoc] nvarchar(100) NULL,
-    [strManScaleFolder] nvarchar(100) NULL,
-    [strPalladiumFTPPassword] nvarchar(100) NULL,
-    [strPalladiumFTPPath] nvarchar(255) NULL,
-    [strPalladiumFTPUserId] nvarchar(100) NULL,
-    [strPayCodeConSeg1CharType] nvarchar(100) NULL,
-    [strPayCodeConSeg2CharType] nvarchar(100) NULL,
-    [strRecCodeConSeg1CharType] nvarchar(100) NULL,
-    [strRecCodeConSeg2CharType] nvarchar(100) NULL,
-    [strSMTP] nvarchar(100) NULL,
-    [strSMTPPwd] nvarchar(100) NULL,
-    [strSMTPUser] nvarchar(100) NULL,
-    [bitAPAllowProcessTotal] bit NULL DEFAULT 0,
-    [bitAPAutoPrintInv] bit NULL DEFAULT 0,
-    [bitAPClearDocs] bit NULL DEFAULT 0,
-    [bitAutoInvokeGRV] bit NULL DEFAULT 0,
+    [bitTransFuture] bit NULL DEFAULT 0,
+    [bitSessionFuture] bit NULL DEFAULT 0,
+    [bitSMSAuto] bit NULL DEFAULT 0,
     [butAutoSMSQu] bit NULL DEFAULT 0,
+    [strAutoSMSQu] nvarchar(100) NULL,
+    [bitAutoSMSSO] bit NULL DEFAULT 0,
+    [strAutoSMSSO] nvarchar(100) NULL,
+    [bitAutoSMSInv] bit NULL DEFAULT 0,
+    [strAutoSMSInv] nvarchar(100) NULL,
+    [bitInvRec] bit NULL DEFAULT 0,
+    [bitInvPay] bit NULL DEFAULT 0,
+    [intCashStatus] int NULL,
+    [bitNegInv] bit NULL DEFAULT 0,
+    [intRefChk] int NULL,
+    [intRefReq] int NULL,
+    [bitSortInvDesc] bit NULL DEFAULT 0,
+    [strAutoRQ] nvarchar(100) NULL,
+    [bitUseCredit] bit NULL DEFAULT 0,
+    [decCreditAmt] decimal(19,4) NULL DEFAULT 0,
+    [bitSendOutlook] bit NULL DEFAULT 0,
+    [strEmailFrom] nvarchar(255) NULL,
+    [strSMTP] nvarchar(100) NULL,
+    [bitSMTPAuth] bit NULL DEFAULT 0,
+    [strSMTPUser] nvarchar(100) NULL,
+    [strSMTPPwd] nvarchar(100) NULL,
+    [bitPCJournal] bit NULL DEFAULT 0,
+    [bitPCInvAdj] bit NULL DEFAULT 0,
+    [bitPCSales] bit NULL DEFAULT 0,
+    [bitPCPurch] bit NULL DEFAULT 0,
+    [bitJELinked] bit NULL DEFAULT 0,
+    [bitInvSessOnly] bit NULL DEFAULT 0,
+    [decRecIntRate] decimal(19,4) NULL DEFAULT 0,
     [bitBlockDesc] bit NULL DEFAULT 0,
-    [bitBlockDescP] bit NULL DEFAULT 0,
     [bitBlockUnit] bit NULL DEFAULT 0,
+    [bitQSUseMarkup] bit NULL DEFAULT 0,
+    [decQSPct] decimal(19,4) NULL DEFAULT 0,
+    [bitBlockDescP] bit NULL DEFAULT 0,
     [bitBlockUnitP] bit NULL DEFAULT 0,
-    [bitCentersPOS] bit NULL DEFAULT 0,
-    [bitFHQRequireApproval] bit NULL DEFAULT 0,
+    [intGLMode] nvarchar(50) NULL,
+    [intSpellMode] int NULL,
+    [intProcessDocs] int NULL,
+    [bitCreditRequestActive] bit NULL DEFAULT 0,
+    [intProcessDocsP] int NULL,
+    [bitAutoApplyCreditNotes] bit NULL DEFAULT 0,
+    [bitUDFinCat] bit NULL DEFAULT 0,
+    [intCNReasonReq] int NULL,
+    [bitVendStockCodes] bit NULL DEFAULT 0,
+    [intSalesPersonReq] int NULL,
+    [bitItemNumConvActive] bit NULL DEFAULT 0,
+    [intPDepartmentReq] int NULL,
+    [intRDepartmentReq] int NULL,
+    [bitARSplitPmtOnCOD] bit NULL DEFAULT 0,
+    [intAPPartDeliveries] int NULL,
+    [intAPOverReceiving] int NULL,
+    [bitBlockOrigInvReprint] bit NULL DEFAULT 0,
     [bitGRVBlindReceive] bit NULL DEFAULT 0,
+    [intAPRefChk] int NULL,
+    [intAPRefReq] int NULL,
+    [bitARAutoPrintInv] bit NULL DEFAULT 0,
+    [intAPAuthReq] int NULL,
+    [intARAuthReq] int NULL,
+    [intPOSAuthReq] int NULL,
+    [bitDSValidateDailySales] bit NULL DEFAULT 0,
+    [bitARClearDocs] bit NULL DEFAULT 0,
+    [bitAPClearDocs] bit NULL DEFAULT 0,
+    [bitAPAutoPrintInv] bit NULL DEFAULT 0,
+    [bitWHAutoPrintInv] bit NULL DEFAULT 0,
+    [bitDSAutoPrintInv] bit NULL DEFAULT 0,
+    [bitStockTakeMethod] bit NULL DEFAULT 0,
+    [intARCreateReturn] int NULL,
+    [intAPCreateReturn] int NULL,
+    [bitARAllowProcessTotal] bit NULL DEFAULT 0,
+    [bitAPAllowProcessTotal] bit NULL DEFAULT 0,
+    [bitPCRecPayJnl] bit NULL DEFAULT 0,
+    [bitProjSales] bit NULL DEFAULT 0,
+    [bitProjFHQuotes] bit NULL DEFAULT 0,
+    [bitProjPurch] bit NULL DEFAULT 0,
+    [bitProjGRV] bit NULL DEFAULT 0,
+    [bitProjAllowPostInactive] bit NULL DEFAULT 0,
+    [intDefUpdateBank] int NULL,
+    [bitProjRecPayJnl] bit NULL DEFAULT 0,
+    [bitAPPmtRequiresApprovals] bit NULL DEFAULT 0,
+    [bitCurrencyHasDecimal] bit NULL DEFAULT 0,
+    [intBlockOnOverdueINV] int NULL,
+    [bitFHQRequireApproval] bit NULL DEFAULT 0,
+    [intRecCodeConvention] int NULL,
+    [intRecCodeConSeg1CharCount] int NULL,
+    [strRecCodeConSeg1CharType] nvarchar(100) NULL,
+    [intRecCodeConSeg2CharCount] int NULL,
+    [strRecCodeConSeg2CharType] nvarchar(100) NULL,
+    [intPayCodeConvention] int NULL,
+    [intPayCodeConSeg1CharCount] int NULL,
+    [strPayCodeConSeg1CharType] nvarchar(100) NULL,
+    [intPayCodeConSeg2CharCount] int NULL,
+    [strPayCodeConSeg2CharType] nvarchar(100) NULL,
+    [strFHQPricelist] nvarchar(100) NULL,
+    [bitWithholdingTaxAR] bit NULL DEFAULT 0,
+    [bitWithholdingTaxAP] bit NULL DEFAULT 0,
+    [bitInvImgOnSI] bit NULL DEFAULT 0,
+    [bitInvImgOnSO] bit NULL DEFAULT 0,
+    [bitInvImgOnSQ] bit NULL DEFAULT 0,
+    [bitInvImgOnSFHQ] bit NULL DEFAULT 0,
+    [bitInvAdjustWHTransferCost] bit NULL DEFAULT 0,
+    [bitProjJournal] bit NULL DEFAULT 0,
+    [bitInvImgOnCR] bit NULL DEFAULT 0,
+    [intReportTimeout] int NULL,
+    [intReportTimeoutVPN] int NULL,
+    [bitAutoInvokeGRV] bit NULL DEFAULT 0,
+    [bitPCAllocPerc] bit NULL DEFAULT 0,
+    [bitARIncludeOpenOrdersInCreditLimit] bit NULL DEFAULT 0,
+    [bitARSalesPersonLevel] bit NULL DEFAULT 0,
+    [bitInvImgOnPI] bit NULL DEFAULT 0,
+    [bitInvImgOnPO] bit NULL DEFAULT 0,
+    [bitInvImgOnPQ] bit NULL DEFAULT 0,
+    [bitDisableAirtime] bit NULL DEFAULT 0,
+    [intAirProvider] int NULL,
+    [strAirURL] nvarchar(100) NULL,
+    [strAirAccNo] nvarchar(100) NULL,
+    [strAirUsername] nvarchar(100) NULL,
+    [strAirPassword] nvarchar(100) NULL,
+    [strAirKey] nvarchar(100) NULL,
+    [bitInvLotsOverUnder] bit NULL DEFAULT 0,
+    [bitSMTPRequireSSL] bit NULL DEFAULT 0,
+    [intSMTPPort] int NULL,
+    [bitInvExtDescOnSI] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSO] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSQ] bit NULL DEFAULT 0,
+    [bitInvExtDescOnSFHQ] bit NULL DEFAULT 0,
     [bitInvExtDescOnCR] bit NULL DEFAULT 0,
     [bitInvExtDescOnPI] bit NULL DEFAULT 0,
     [bitInvExtDescOnPO] bit NULL DEFAULT 0,
     [bitInvExtDescOnPQ] bit NULL DEFAULT 0,
-    [bitInvExtDescOnSFHQ] bit NULL DEFAULT 0,
-    [bitInvExtDescOnSI] bit NULL DEFAULT 0,
-    [bitInvExtDescOnSO] bit NULL DEFAULT 0,
-    [bitInvExtDescOnSQ] bit NULL DEFAULT 0,
-    [bitInvImgOnCR] bit NULL DEFAULT 0,
-    [bitInvImgOnPI] bit NULL DEFAULT 0,
-    [bitInvImgOnPO] bit NULL DEFAULT 0,
-    [bitInvImgOnPQ] bit NULL DEFAULT 0,
-    [bitInvImgOnSFHQ] bit NULL DEFAULT 0,
-    [bitInvImgOnSI] bit NULL DEFAULT 0,
-    [bitInvImgOnSO] bit NULL DEFAULT 0,
-    [bitInvImgOnSQ] bit NULL DEFAULT 0,
-    [bitNonIntegratedChanged] bit NULL DEFAULT 0,
-    [bitPCPurch] bit NULL DEFAULT 0,
+    [bitARDefSP] bit NULL DEFAULT 0,
+    [bitARDefDept] bit NULL DEFAULT 0,
+    [bitAPDefDept] bit NULL DEFAULT 0,
+    [bitAirAllowDocumentCrediting] bit NULL DEFAULT 0,
+    [bitCentersPOS] bit NULL DEFAULT 0,
     [bitPOSEnableCenters] bit NULL DEFAULT 0,
-    [bitProjAllowPostInactive] bit NULL DEFAULT 0,
-    [bitProjFHQuotes] bit NULL DEFAULT 0,
-    [bitProjGRV] bit NULL DEFAULT 0,
-    [bitProjPurch] bit NULL DEFAULT 0,
-    [bitVendStockCodes] bit NULL DEFAULT 0,
-    [bitWHAutoPrintInv] bit NULL DEFAULT 0,
-    [intAPOverReceiving] int NULL,
-    [intAPPartDeliveries] int NULL,
-    [intAPRefChk] int NULL,
+    [bitPOSEnableUDF] bit NULL DEFAULT 0,
+    [bitPOSEnableUpsell] bit NULL DEFAULT 0,
+    [bitARCompoundedInt] bit NULL DEFAULT 0,
+    [intGPCalcInvLevel] int NULL,
+    [intGPCalcLPP] int NULL,
+    [intOverCreditLimit] int NULL,
+    [intBlockOnOverdueORD] int NULL,
+    [bitBlockOnOverdueORDConvert] bit NULL DEFAULT 0,
+    [bitOverCreditLimitConvert] bit NULL DEFAULT 0,
+    [decCreditBlockSILimit] decimal(19,4) NULL DEFAULT 0,
+    [decCreditBlockSOLimit] decimal(19,4) NULL DEFAULT 0,
+    [bitWHAutoAssignPT] bit NULL DEFAULT 0,
+    [bitProjDelAdvice] bit NULL DEFAULT 0,
+    [bitARDelAdvSO] bit NULL DEFAULT 0,
+    [bitAutoInvokeDA] bit NULL DEFAULT 0,
+    [bitARShowPricesDAProcess] bit NULL DEFAULT 0,
+    [bitARShowPricesDAPrint] bit NULL DEFAULT 0,
+    [blnARRequestVAT] bit NULL DEFAULT 0,
+    [decARMinValueForVAT] decimal(19,4) NULL DEFAULT 0,
+    [bitNegInvMovingAvg] bit NULL DEFAULT 0,
+    [bitAddSignature] bit NULL DEFAULT 0,
+    [bitNonIntegrated] bit NULL DEFAULT 0,
+    [bitNonIntegratedChanged] bit NULL DEFAULT 0,
     [intDecimalQuantity] int NULL,
-    [intProcessDocsP] int NULL,
-    [strAirAccNo] nvarchar(100) NULL,
-    [strAutoPI] nvarchar(100) NULL,
-    [strAutoPO] nvarchar(100) NULL,
-    [strFHQPricelist] nvarchar(100) NULL
+    [bitManScaleRead] bit NULL DEFAULT 0,
+    [strManScaleFolder] nvarchar(100) NULL,
+    [bitManOverUnder] bit NULL DEFAULT 0,
+    [intManAuthReq] int NULL,
+    [bitAPToMDaP] bit NULL DEFAULT 0,
+    [bitWHAutoPrintPT] bit NULL DEFAULT 0,
+    [bitWHAutoIssuePT] bit NULL DEFAULT 0,
+    [intGLRPJDepartmentReq] nvarchar(50) NULL,
+    [bitPCInvIssReq] bit NULL DEFAULT 0,
+    [bitProjInvAdj] bit NULL DEFAULT 0,
+    [bitProjInvIssReq] bit NULL DEFAULT 0,
+    [bitProjInvIntReq] bit NULL DEFAULT 0,
+    [blnPOApprovalsEnable] bit NULL DEFAULT 0,
+    [blnPOApprovalsDocLimitEnable] bit NULL DEFAULT 0,
+    [blnPOApprovalsVenLimitEnable] bit NULL DEFAULT 0,
+    [decPODefaultDocLimit] decimal(19,4) NULL DEFAULT 0,
+    [decPODefaultVenLimit] decimal(19,4) NULL DEFAULT 0,
+    [bitInvExtDescOnBRQ] bit NULL DEFAULT 0,
+    [bitInvImgOnBRQ] bit NULL DEFAULT 0,
+    [bitWHRecSerialLotNum] bit NULL DEFAULT 0,
+    [bitManStandardCost] bit NULL DEFAULT 0,
+    [bitPurchCostVar] bit NULL DEFAULT 0,
+    [bitWarnPurchOver] bit NULL DEFAULT 0,
+    [decWarnPurchOverPerc] decimal(19,4) NULL DEFAULT 0,
+    [intSOUnavailable] int NULL,
+    [decDimensionFactor] decimal(19,4) NULL DEFAULT 0,
+    [bitActivateProcessingDocument] bit NULL DEFAULT 0,
+    [intDepreciationCalculationMethod] int NULL,
+    [strDimUnitOfMeasure] nvarchar(100) NULL,
+    [strGLAccountSegment] nvarchar(255) NULL,
+    [intBlockOverCreditLimitINV] int NULL,
+    [decBlockOverCreditLimitINV] decimal(19,4) NULL DEFAULT 0,
+    [decBlockOverCreditLimitSO] decimal(19,4) NULL DEFAULT 0,
+    [bitProjInvRepack] bit NULL DEFAULT 0,
+    [blnPROApprovalsPO] bit NULL DEFAULT 0,
+    [blnPROApprovalsPR] bit NULL DEFAULT 0,
+    [bitCustStockCodes] bit NULL DEFAULT 0,
+    [decSSPPercentage] decimal(19,4) NULL DEFAULT 0,
+    [intSSPMargMark] int NULL,
+    [intSSPUpdate] int NULL,
+    [intSSPRound] int NULL,
+    [bitARReceiptsOnSalesOrder] bit NULL DEFAULT 0,
+    [bitARDropShipments] bit NULL DEFAULT 0,
+    [intAccrualProcess] int NULL,
+    [bitCenterBM] bit NULL DEFAULT 0,
+    [bitProjBM] bit NULL DEFAULT 0,
+    [bitManPromtekRead] bit NULL DEFAULT 0,
+    [strManPromtekLoc] nvarchar(100) NULL,
+    [bitAllowBin] bit NULL DEFAULT 0,
+    [strCompCode] nvarchar(100) NULL,
+    [strPalladiumFTPPath] nvarchar(255) NULL,
+    [strPalladiumFTPUserId] nvarchar(100) NULL,
+    [strPalladiumFTPPassword] nvarchar(100) NULL,
+    [strPromtekFTPPath] nvarchar(255) NULL,
+    [strPromtekFTPUserID] nvarchar(255) NULL,
+    [strPromtekFTPPassword] nvarchar(255) NULL,
+    [intCBDefaultItem] int NULL,
+    [intARConfirmDelDtOnSaleDoc] int NULL,
+    [bitARDeliveryAdvice] bit NULL DEFAULT 0,
+    [strManPromtekBinLoc] nvarchar(100) NULL,
+    [bitPODRequired] bit NULL DEFAULT 0,
+    [blnIRApprovalsEnable] bit NULL DEFAULT 0,
+    [blnIRApprovalsDocLimitEnable] bit NULL DEFAULT 0,
+    [blnIRApprovalsEmpLimitEnable] bit NULL DEFAULT 0,
+    [decIRDefaultDocLimit] decimal(19,4) NULL DEFAULT 0,
+    [decIRDefaultEmpLimit] decimal(19,4) NULL DEFAULT 0,
+    [bitInvEmpLevel] bit NULL DEFAULT 0,
+    [bitEasyRosterDatabaseUpdate] bit NULL DEFAULT 0,
+    [strEasyRosterServerName] nvarchar(255) NULL,
+    [strEasyRosterUsername] nvarchar(255) NULL,
+    [strEasyRosterPassword] nvarchar(255) NULL,
+    [strEasyRosterDatabase] nvarchar(255) NULL,
+    [bitAllowControlAccAR] bit NULL DEFAULT 0,
+    [bitAllowControlAccAP] bit NULL DEFAULT 0,
+    [bitESDEanbled] bit NULL DEFAULT 0,
+    [strESDCountry] nvarchar(100) NULL,
+    [intAppPassword] int NULL,
+    [strAppPassword] nvarchar(100) NULL,
+    [bitOAuthEnable] bit NULL DEFAULT 0,
+    [blnUsePOApprovals] bit NULL DEFAULT 0,
+    [intUserTrackingActivate] int NULL,
+    [dteUpdated] datetime NULL,
+    [bitTrackBudgetsonPurchaseRequisitions] bit NULL DEFAULT 0,
+    [bitBlockOrigReceiptReprint] AS (CAST(0 AS bit)),
+    [bitBranchTransferDefaultMethod] AS (CAST(0 AS bit)),
+    [bitCentersStockCount] AS (CAST(0 AS bit)),
+    [bitIREmpMandatory] AS (CAST(0 AS bit)),
+    [bitIREnforceSecurity] AS (CAST(0 AS bit)),
+    [bitIRIssueToInvoice] AS (CAST(0 AS bit)),
+    [bitIRNonBudgetApproval] AS (CAST(0 AS bit)),
+    [bitIsCreditNoteApprovalsActivated] AS (CAST(0 AS bit)),
+    [bitIsCustAttchEmailPassword] AS (CAST(0 AS bit)),
+    [bitIsGeneralLedgerJournalApprovalsActivated] AS (CAST(0 AS bit)),
+    [bitIsVendAttchEmailPassword] AS (CAST(0 AS bit)),
+    [bitProjMan] AS (CAST(0 AS bit)),
+    [intCapexBudgetForDept] AS (CAST(0 AS int)),
+    [intSalesAccrualProcess] AS ([intAccrualProcess]),
+    [intWHOverPicking] AS (CAST(0 AS int)),
+    [strClientID] AS (CAST(NULL AS nvarchar(255))),
+    [strClientSecret] AS (CAST(NULL AS nvarchar(255)))
 )
 GO
 
@@ -1198,8 +1221,7 @@ CREATE TABLE [dbo].[tblVendors] (
 )
 GO
 
--- In the order of frmCustomers' positional INSERT (94 values); bitExclCommission and the
--- columns added later by ALTER follow.
+-- In the order of frmCustomers' positional INSERT (94 values).
 CREATE TABLE [dbo].[tblCustomers] (
     [strCustName] nvarchar(255) NOT NULL,
     [strStreet1] nvarchar(100) NULL,
@@ -1294,9 +1316,13 @@ CREATE TABLE [dbo].[tblCustomers] (
     [strDocPassword] nvarchar(100) NULL,
     [blnIsSynctwebstore] bit NULL DEFAULT 0,
     [strWebstoreEmail] nvarchar(255) NULL,
-    [strKenyaCustPin] nvarchar(100) NULL,
-    [bitExclCommission] bit NULL DEFAULT 0,
-    CONSTRAINT [PK_tblCustomers] PRIMARY KEY ([strCustName])
+    [strKenyaCustPin] nvarchar(100) NULL
+)
+GO
+
+-- The customers left out of sales persons' commission (one row each).
+CREATE TABLE [dbo].[tblCustomerExclCommission] (
+    [strCustName] nvarchar(255) NULL
 )
 GO
 
@@ -2590,7 +2616,14 @@ CREATE TABLE [dbo].[tblTaxCodes] (
     [bitDefVendors] bit NULL DEFAULT 0,
     [bitDefCBPayments] bit NULL DEFAULT 0,
     [bitDefCBReceipts] bit NULL DEFAULT 0,
-    [dteRowUpdated] datetime NULL
+    [dteRowUpdated] datetime NULL,
+    [bitRequiresOrderNumber] bit NULL DEFAULT 0,
+    [strReferenceLabel] nvarchar(100) NULL,
+    [bitSetLength] bit NULL DEFAULT 0,
+    [intMinLength] int NULL,
+    [intMaxLength] int NULL,
+    [bitValidateCharacters] bit NULL DEFAULT 0,
+    [intValidationCharacterType] int NULL
 )
 GO
 
@@ -2625,7 +2658,12 @@ CREATE TABLE [dbo].[tblPOSDrs] (
     [decCloseVal] decimal(19,4) NULL DEFAULT 0,
     [decCurrentVal] decimal(19,4) NULL DEFAULT 0,
     [decOpenVal] decimal(19,4) NULL DEFAULT 0,
-    [dteClosed] datetime NULL
+    [dteClosed] datetime NULL,
+    [intProfileMenuId] int NULL,
+    [intShortcutbarId] int NULL,
+    [strCashTender] nvarchar(100) NULL,
+    [bitAllowChangeUsers] bit NULL DEFAULT 0,
+    [strCreateUser] nvarchar(100) NULL
 )
 GO
 
@@ -2768,11 +2806,10 @@ CREATE TABLE [dbo].[tblApprovalsDocLimit] (
 )
 GO
 
+-- In the order of ClPOApprovers' positional INSERT (SMS, e-mail, approver type, notification type).
 CREATE TABLE [dbo].[tblApprovalsNotifications] (
-    [col1] nvarchar(255) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
+    [NotificationSMS] bit NULL DEFAULT 0,
+    [NotificationEMAIL] bit NULL DEFAULT 0,
     [intApproverType] int NULL,
     [intNotificationType] int NULL
 )
@@ -2981,24 +3018,19 @@ CREATE TABLE [dbo].[tblBankManagerImports] (
 )
 GO
 
+-- In the order of ucBankManagerMapping's positional INSERT (the parameters carry an I suffix); lngId numbers the mappings.
 CREATE TABLE [dbo].[tblBankManagerMappings] (
-    [strMappingNameI] nvarchar(255) NULL,
-    [strDocumentTypeI] nvarchar(100) NULL,
-    [strAccountTypeI] nvarchar(100) NULL,
-    [strCustNameI] nvarchar(255) NULL,
-    [strVendNameI] nvarchar(255) NULL,
-    [intGLNumberI] nvarchar(50) NULL,
-    [strCommentI] nvarchar(max) NULL,
-    [strTaxCodeI] nvarchar(100) NULL,
-    [lngPriorityI] bigint NULL,
-    [bitImportComment] bit NULL DEFAULT 0,
+    [lngId] bigint IDENTITY(1,1) NOT NULL,
     [strMappingName] nvarchar(255) NULL,
     [strDocumentType] nvarchar(100) NULL,
     [strAccountType] nvarchar(100) NULL,
     [strCustName] nvarchar(255) NULL,
     [strVendName] nvarchar(255) NULL,
     [intGLNumber] nvarchar(50) NULL,
-    [strTaxCode] nvarchar(100) NULL
+    [strComment] nvarchar(max) NULL,
+    [strTaxCode] nvarchar(100) NULL,
+    [lngPriority] bigint NULL,
+    [bitImportComment] bit NULL DEFAULT 0
 )
 GO
 
@@ -3010,6 +3042,7 @@ CREATE TABLE [dbo].[tblBankRecTrans] (
 )
 GO
 
+-- In the order of frmBuyers' positional INSERT (the year's purchases go in as @SQdecYTDSales and are read as decYTDPurchases).
 CREATE TABLE [dbo].[tblBuyers] (
     [strBuyerName] nvarchar(255) NULL,
     [strStreet1] nvarchar(100) NULL,
@@ -3021,9 +3054,9 @@ CREATE TABLE [dbo].[tblBuyers] (
     [strCellPhone] nvarchar(100) NULL,
     [strFax] nvarchar(100) NULL,
     [strEmail] nvarchar(255) NULL,
-    [decYTDSales] decimal(19,4) NULL DEFAULT 0,
+    [decYTDPurchases] decimal(19,4) NULL DEFAULT 0,
     [bitInactive] bit NULL DEFAULT 0,
-    [col13] nvarchar(255) NULL,
+    [dteUpdated] datetime NULL,
     [dteSince] datetime NULL,
     [strNotes] nvarchar(max) NULL,
     [col16] nvarchar(255) NULL,
@@ -3032,9 +3065,7 @@ CREATE TABLE [dbo].[tblBuyers] (
     [strFacebook] nvarchar(100) NULL,
     [strLinkedIn] nvarchar(100) NULL,
     [strSkype] nvarchar(100) NULL,
-    [imgPicture] varbinary(max) NULL,
-    [decYTDPurchases] decimal(19,4) NULL DEFAULT 0,
-    [dteUpdated] datetime NULL
+    [imgPicture] varbinary(max) NULL
 )
 GO
 
@@ -3192,6 +3223,7 @@ CREATE TABLE [dbo].[tblCompanyLoc] (
 )
 GO
 
+-- In the order of frmWHContPicker's positional INSERT (22 values); the delivery columns the container reports read are computed.
 CREATE TABLE [dbo].[tblContainers] (
     [strCntDocID] nvarchar(100) NULL,
     [dteSystemDate] datetime NULL,
@@ -3215,10 +3247,10 @@ CREATE TABLE [dbo].[tblContainers] (
     [decVolD] decimal(19,4) NULL DEFAULT 0,
     [decCuVol] decimal(19,4) NULL DEFAULT 0,
     [decWeight] decimal(19,4) NULL DEFAULT 0,
-    [bitCustMultiple] bit NULL DEFAULT 0,
-    [strDelVehicleCode] nvarchar(100) NULL,
-    [strDelDriverCode] nvarchar(100) NULL,
-    [strDelRouteCode] nvarchar(100) NULL
+    [bitCustMultiple] AS (CAST(0 AS bit)),
+    [strDelVehicleCode] AS (CAST(NULL AS nvarchar(100))),
+    [strDelDriverCode] AS (CAST(NULL AS nvarchar(100))),
+    [strDelRouteCode] AS (CAST(NULL AS nvarchar(100)))
 )
 GO
 
@@ -3383,8 +3415,9 @@ CREATE TABLE [dbo].[tblCust] (
 )
 GO
 
+-- In the order of frmCustomerCats' positional INSERT; the arrears penalty goes in as @SQintArrPenalty and is read as decArrPenalty.
 CREATE TABLE [dbo].[tblCustomerCat] (
-    [col1] nvarchar(255) NULL,
+    [strCustCategory] nvarchar(100) NULL,
     [strDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
     [bitIsHP] bit NULL DEFAULT 0,
@@ -3393,10 +3426,8 @@ CREATE TABLE [dbo].[tblCustomerCat] (
     [decISDefFinChrge] decimal(19,4) NULL DEFAULT 0,
     [strInstallSaleFC] nvarchar(100) NULL,
     [strInstallSaleTaxCode] nvarchar(100) NULL,
-    [intArrPenalty] int NULL,
-    [col11] nvarchar(255) NULL,
-    [strCustCategory] nvarchar(100) NULL,
-    [decArrPenalty] decimal(19,4) NULL DEFAULT 0
+    [decArrPenalty] decimal(19,4) NULL DEFAULT 0,
+    [dteSystemDate] datetime NULL
 )
 GO
 
@@ -3465,20 +3496,9 @@ CREATE TABLE [dbo].[tblCustomerSales] (
 )
 GO
 
+-- In the order of frmCustomers' positional INSERT (the customer, then the targets of periods 1-12).
 CREATE TABLE [dbo].[tblCustomersT] (
     [strCustName] nvarchar(255) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
-    [col5] nvarchar(255) NULL,
-    [col6] nvarchar(255) NULL,
-    [col7] nvarchar(255) NULL,
-    [col8] nvarchar(255) NULL,
-    [col9] nvarchar(255) NULL,
-    [col10] nvarchar(255) NULL,
-    [col11] nvarchar(255) NULL,
-    [col12] nvarchar(255) NULL,
-    [col13] nvarchar(255) NULL,
     [decPeriod1] decimal(19,4) NULL DEFAULT 0,
     [decPeriod2] decimal(19,4) NULL DEFAULT 0,
     [decPeriod3] decimal(19,4) NULL DEFAULT 0,
@@ -3494,13 +3514,14 @@ CREATE TABLE [dbo].[tblCustomersT] (
 )
 GO
 
+-- In the order of 001's positional INSERT (frmSales) and of frmReceipts' read: customer column 6, withholding tax 27-30.
 CREATE TABLE [dbo].[tblCustPay] (
     [lngCustPayID] bigint NULL,
     [dteSystemDate] datetime NULL,
     [dteJournalDate] datetime NULL,
     [strUserName] nvarchar(255) NULL,
     [lngJourID] bigint NULL,
-    [strCustID] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
     [strSource] nvarchar(100) NULL,
     [intBankAcct] int NULL,
     [decAmount] decimal(19,4) NULL DEFAULT 0,
@@ -3521,17 +3542,11 @@ CREATE TABLE [dbo].[tblCustPay] (
     [strBankCurrency] nvarchar(100) NULL,
     [decBankAmount] decimal(19,4) NULL DEFAULT 0,
     [decBankAmountF] decimal(19,4) NULL DEFAULT 0,
-    [col27] nvarchar(255) NULL,
-    [col28] nvarchar(255) NULL,
-    [col29] nvarchar(255) NULL,
-    [col30] nvarchar(255) NULL,
-    [strPaidBy] nvarchar(100) NULL,
-    [col32] nvarchar(255) NULL,
-    [strCustName] nvarchar(255) NULL,
     [strWHTaxCode] nvarchar(100) NULL,
     [decWHPerc] decimal(19,4) NULL DEFAULT 0,
     [decWHAmt] decimal(19,4) NULL DEFAULT 0,
     [decWHAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strPaidBy] nvarchar(100) NULL,
     [bitPrinted] bit NULL DEFAULT 0
 )
 GO
@@ -3544,9 +3559,10 @@ CREATE TABLE [dbo].[tblCustRpt] (
 )
 GO
 
+-- In the order of 001's positional INSERT (frmSales, frmCustomers): the customer is column 2, read as strCustName.
 CREATE TABLE [dbo].[tblCustTrans] (
     [lngCustTrID] bigint NULL,
-    [strCustID] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
     [dteSystemDate] datetime NULL,
     [dteJournalDate] datetime NULL,
     [strUserName] nvarchar(255) NULL,
@@ -3568,10 +3584,7 @@ CREATE TABLE [dbo].[tblCustTrans] (
     [dteDiscExpires] datetime NULL,
     [dteDueDate] datetime NULL,
     [strJEDocID] nvarchar(100) NULL,
-    [strOrdDocID] nvarchar(100) NULL,
-    [strCustName] nvarchar(255) NULL,
-    [intDocType] tinyint NULL,
-    [bitCleared] bit NULL DEFAULT 0
+    [strOrdDocID] nvarchar(100) NULL
 )
 GO
 
@@ -3792,7 +3805,8 @@ GO
 CREATE TABLE [dbo].[tblDepositsCK] (
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strDepDocID] nvarchar(100) NULL
+    [strDepDocID] nvarchar(100) NULL,
+    [lngCustPayID] bigint NULL
 )
 GO
 
@@ -3829,7 +3843,16 @@ CREATE TABLE [dbo].[tblDiscountMatrix] (
 GO
 
 CREATE TABLE [dbo].[tblEFDRegisterConfigKenya] (
-    [intKenyaConfigurationType] int NULL
+    [intKenyaConfigurationType] int NULL,
+    [strPassword] nvarchar(255) NULL,
+    [strIPAddress] nvarchar(100) NULL,
+    [intPort] int NULL,
+    [strSerialNumber] nvarchar(100) NULL,
+    [strKenyaBranchId] nvarchar(100) NULL,
+    [strCUPin] nvarchar(100) NULL,
+    [strKenyaBasicAuthKey] nvarchar(255) NULL,
+    [strKenyaInvoicePIN] nvarchar(100) NULL,
+    [strKenyaConnectionURL] nvarchar(255) NULL
 )
 GO
 
@@ -3855,6 +3878,7 @@ CREATE TABLE [dbo].[tblEmployeeCenter] (
 )
 GO
 
+-- In the order of frmEmployees' positional INSERT (the department goes in as @SQintDeptID and is read as intDept).
 CREATE TABLE [dbo].[tblEmployees] (
     [strEmpNumber] nvarchar(100) NULL,
     [strEmpName] nvarchar(255) NULL,
@@ -3863,10 +3887,10 @@ CREATE TABLE [dbo].[tblEmployees] (
     [strTagNo] nvarchar(100) NULL,
     [strTelNo] nvarchar(100) NULL,
     [strEmail] nvarchar(255) NULL,
-    [intDeptID] int NULL,
+    [intDept] int NULL,
     [strDefaultApprover] nvarchar(100) NULL,
     [bitInactive] bit NULL DEFAULT 0,
-    [col11] nvarchar(255) NULL,
+    [dteLastUpdated] datetime NULL,
     [dteSince] datetime NULL,
     [col13] nvarchar(255) NULL,
     [dteInactiveDate] datetime NULL,
@@ -3887,9 +3911,7 @@ CREATE TABLE [dbo].[tblEmployees] (
     [lngProfileId] bigint NULL,
     [dteBudgetDate] datetime NULL,
     [bitNonBudgetRefNo] bit NULL DEFAULT 0,
-    [strPinNo] nvarchar(100) NULL,
-    [intDept] int NULL,
-    [dteLastUpdated] datetime NULL
+    [strPinNo] nvarchar(100) NULL
 )
 GO
 
@@ -3920,6 +3942,7 @@ CREATE TABLE [dbo].[tblFiles] (
 )
 GO
 
+-- In the order of clFormsSets' positional INSERT (88 values: 18 bitGlobal, 19 strMachine, the POS forms in the eight '' slots 78-85); clFormsSets reads strPOSCD at index 91, so columns 89-92 are computed.
 CREATE TABLE [dbo].[tblForms] (
     [strPO] nvarchar(100) NULL,
     [strPI] nvarchar(100) NULL,
@@ -3938,8 +3961,8 @@ CREATE TABLE [dbo].[tblForms] (
     [col15] nvarchar(255) NULL,
     [col16] nvarchar(255) NULL,
     [col17] nvarchar(255) NULL,
-    [col18] nvarchar(255) NULL,
-    [col19] nvarchar(255) NULL,
+    [bitGlobal] bit NULL DEFAULT 0,
+    [strMachine] nvarchar(100) NULL,
     [col20] nvarchar(255) NULL,
     [col21] nvarchar(255) NULL,
     [col22] nvarchar(255) NULL,
@@ -3998,19 +4021,21 @@ CREATE TABLE [dbo].[tblForms] (
     [strOSOS] nvarchar(100) NULL,
     [strRecMsgOSOS] nvarchar(100) NULL,
     [strHPCS] nvarchar(100) NULL,
-    [col78] nvarchar(255) NULL,
-    [col79] nvarchar(255) NULL,
-    [col80] nvarchar(255) NULL,
-    [col81] nvarchar(255) NULL,
-    [col82] nvarchar(255) NULL,
-    [col83] nvarchar(255) NULL,
-    [col84] nvarchar(255) NULL,
-    [col85] nvarchar(255) NULL,
+    [strPOSSO] nvarchar(100) NULL,
+    [strPOSSQ] nvarchar(100) NULL,
+    [strPOSLB] nvarchar(100) NULL,
+    [strPOSDE] nvarchar(100) NULL,
+    [strPOSMR] nvarchar(100) NULL,
+    [strPOSVP] nvarchar(100) NULL,
+    [strPOSRC] nvarchar(100) NULL,
+    [strPOSRCCopy] nvarchar(100) NULL,
     [strInvBT] nvarchar(100) NULL,
     [strInvBTO] nvarchar(100) NULL,
     [strInvBTR] nvarchar(100) NULL,
-    [bitGlobal] bit NULL DEFAULT 0,
-    [strMachine] nvarchar(100) NULL
+    [col89] AS (CAST(NULL AS nvarchar(100))),
+    [col90] AS (CAST(NULL AS nvarchar(100))),
+    [col91] AS (CAST(NULL AS nvarchar(100))),
+    [strPOSCD] AS (CAST(NULL AS nvarchar(100)))
 )
 GO
 
@@ -4037,6 +4062,7 @@ CREATE TABLE [dbo].[tblFormsLabelDocs] (
 )
 GO
 
+-- In the order of clFormsSets' positional INSERT (61 values, the POS printers in the eight '' slots 51-58); clFormsSets reads strPOSCD at index 64, so columns 62-65 are computed.
 CREATE TABLE [dbo].[tblFormsP] (
     [strPO] nvarchar(100) NULL,
     [strPI] nvarchar(100) NULL,
@@ -4088,17 +4114,21 @@ CREATE TABLE [dbo].[tblFormsP] (
     [strHP] nvarchar(100) NULL,
     [col49] nvarchar(255) NULL,
     [col50] nvarchar(255) NULL,
-    [col51] nvarchar(255) NULL,
-    [col52] nvarchar(255) NULL,
-    [col53] nvarchar(255) NULL,
-    [col54] nvarchar(255) NULL,
-    [col55] nvarchar(255) NULL,
-    [col56] nvarchar(255) NULL,
-    [col57] nvarchar(255) NULL,
-    [col58] nvarchar(255) NULL,
+    [strPOSSO] nvarchar(100) NULL,
+    [strPOSSQ] nvarchar(100) NULL,
+    [strPOSLB] nvarchar(100) NULL,
+    [strPOSDE] nvarchar(100) NULL,
+    [strPOSMR] nvarchar(100) NULL,
+    [strPOSVP] nvarchar(100) NULL,
+    [strPOSRC] nvarchar(100) NULL,
+    [strPOSRCCopy] nvarchar(100) NULL,
     [strInvBT] nvarchar(100) NULL,
     [strInvBTO] nvarchar(100) NULL,
-    [strInvBTR] nvarchar(100) NULL
+    [strInvBTR] nvarchar(100) NULL,
+    [col62] AS (CAST(NULL AS nvarchar(100))),
+    [col63] AS (CAST(NULL AS nvarchar(100))),
+    [col64] AS (CAST(NULL AS nvarchar(100))),
+    [strPOSCD] AS (CAST(NULL AS nvarchar(100)))
 )
 GO
 
@@ -4145,7 +4175,8 @@ CREATE TABLE [dbo].[tblIntBillTracking] (
     [dteIntRunDate] datetime NULL,
     [decIntSubTotal] decimal(19,4) NULL DEFAULT 0,
     [decIntVAT] decimal(19,4) NULL DEFAULT 0,
-    [decIntTotal] decimal(19,4) NULL DEFAULT 0
+    [decIntTotal] decimal(19,4) NULL DEFAULT 0,
+    [strDocNumber] nvarchar(100) NULL
 )
 GO
 
@@ -4423,7 +4454,10 @@ CREATE TABLE [dbo].[tblInvItemTax] (
     [bitOverrideTax] bit NULL DEFAULT 0,
     [bitUseMTV] bit NULL DEFAULT 0,
     [strPartNumber] nvarchar(100) NULL,
-    [strKenyaItemTaxCode] nvarchar(100) NULL
+    [strKenyaItemTaxCode] nvarchar(100) NULL,
+    [decMinTaxAmount] decimal(19,4) NULL,
+    [strAffectedTaxCodes] nvarchar(max) NULL,
+    [strOverridingTaxCode] nvarchar(100) NULL
 )
 GO
 
@@ -4445,22 +4479,21 @@ CREATE TABLE [dbo].[tblInvLocSec] (
 )
 GO
 
+-- In the order of 001's positional INSERT (frmWHReceiving, frmInvCount, frmManufactureJobs, frmWHStockPick).
 CREATE TABLE [dbo].[tblInvLotExt] (
     [strPartNumber] nvarchar(100) NULL,
     [strLotNumber] nvarchar(100) NULL,
     [strLocName] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
     [bitExpiryDate] bit NULL DEFAULT 0,
     [dteExpiryDate] datetime NULL,
     [dteUpdatedDate] datetime NULL,
     [lngBinId] bigint NULL,
-    [col9] nvarchar(255) NULL,
-    [decQty] decimal(19,4) NULL DEFAULT 0,
-    [dteRowUpdated] datetime NULL,
-    [strBinCode] nvarchar(100) NULL
+    [dteRowUpdated] datetime NULL
 )
 GO
 
+-- In the order of 001's positional INSERT (frmCustomers, frmMain_Control: 80 values).
 CREATE TABLE [dbo].[tblInvoiceDoc] (
     [strInvDocID] nvarchar(100) NULL,
     [lngInvTrackID] bigint NULL,
@@ -4534,16 +4567,14 @@ CREATE TABLE [dbo].[tblInvoiceDoc] (
     [col70] nvarchar(255) NULL,
     [col71] nvarchar(255) NULL,
     [col72] nvarchar(255) NULL,
-    [col73] nvarchar(255) NULL,
+    [bitIsFromWorkshop] bit NULL DEFAULT 0,
     [col74] nvarchar(255) NULL,
-    [col75] nvarchar(255) NULL,
-    [col76] nvarchar(255) NULL,
-    [col77] nvarchar(255) NULL,
+    [bitNoPODRequired] bit NULL DEFAULT 0,
+    [strEmail] nvarchar(255) NULL,
+    [bitNewsSubscribed] bit NULL DEFAULT 0,
     [col78] nvarchar(255) NULL,
     [col79] nvarchar(255) NULL,
-    [col80] nvarchar(255) NULL,
-    [bitIsFromWorkshop] bit NULL DEFAULT 0,
-    [bitNoPODRequired] bit NULL DEFAULT 0
+    [col80] nvarchar(255) NULL
 )
 GO
 
@@ -4650,6 +4681,7 @@ CREATE TABLE [dbo].[tblInvoiceDocDTVouchers] (
 )
 GO
 
+-- In the order of frmVendors' positional INSERT (63 values; the buyer is the last, '').
 CREATE TABLE [dbo].[tblInvoiceDocP] (
     [strInvPDocID] nvarchar(100) NULL,
     [lngInvTrackID] bigint NULL,
@@ -4713,10 +4745,7 @@ CREATE TABLE [dbo].[tblInvoiceDocP] (
     [col60] nvarchar(255) NULL,
     [col61] nvarchar(255) NULL,
     [col62] nvarchar(255) NULL,
-    [col63] nvarchar(255) NULL,
-    [strBuyerName] nvarchar(255) NULL,
-    [strType] nvarchar(100) NULL,
-    [strLocation] nvarchar(100) NULL
+    [strBuyerName] nvarchar(255) NULL
 )
 GO
 
@@ -5091,21 +5120,19 @@ CREATE TABLE [dbo].[tblInvRepackDocDTSerial] (
 )
 GO
 
+-- In the order of 001's positional INSERT (frmWHReceiving, frmInvCount, frmManufactureJobs, frmWHStockPick).
 CREATE TABLE [dbo].[tblInvSerialExt] (
     [strPartNumber] nvarchar(100) NULL,
     [strSerialNumber] nvarchar(100) NULL,
     [strLocName] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
     [intStatus] int NULL,
     [strDocID] nvarchar(100) NULL,
     [dteUpdatedDate] datetime NULL,
     [bitDimensionExist] bit NULL DEFAULT 0,
     [strDimension] nvarchar(100) NULL,
     [lngBinId] bigint NULL,
-    [col11] nvarchar(255) NULL,
-    [decQty] decimal(19,4) NULL DEFAULT 0,
-    [strBinCode] nvarchar(100) NULL,
-    [bitExpiryDate] bit NULL DEFAULT 0
+    [dteRowUpdated] datetime NULL
 )
 GO
 
@@ -5294,18 +5321,19 @@ CREATE TABLE [dbo].[tblInvUpsell] (
 )
 GO
 
+-- The vendor spreadsheet's header names mapped to each field (frmInvVendFieldMapping writes the chosen header text).
 CREATE TABLE [dbo].[tblInvVendMapping] (
     [strVendorName] nvarchar(255) NULL,
     [strPartNumber] nvarchar(100) NULL,
     [strVendName] nvarchar(255) NULL,
     [strItemCode] nvarchar(100) NULL,
     [strItemDesc] nvarchar(255) NULL,
-    [intWarrantyDays] int NULL,
-    [decPrice] decimal(19,4) NULL DEFAULT 0,
-    [decLocalPrice] decimal(19,4) NULL DEFAULT 0,
-    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
-    [decLandedCostFactor] decimal(19,4) NULL DEFAULT 0,
-    [bitPreferred] bit NULL DEFAULT 0
+    [intWarrantyDays] nvarchar(255) NULL,
+    [decPrice] nvarchar(255) NULL,
+    [decLocalPrice] nvarchar(255) NULL,
+    [decDiscPerc] nvarchar(255) NULL,
+    [decLandedCostFactor] nvarchar(255) NULL,
+    [bitPreferred] nvarchar(255) NULL
 )
 GO
 
@@ -5615,67 +5643,47 @@ CREATE TABLE [dbo].[tblLabelFormsDocs] (
 )
 GO
 
+-- In the order of frmCompanyOptions' positional INSERT (32 numbers: @SQInv ... @SQProcJobsOX); lngGLANumber, which only frmJournalEntry reads, is computed.
 CREATE TABLE [dbo].[tblLastIDs] (
-    [col1] nvarchar(255) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
-    [col5] nvarchar(255) NULL,
-    [col6] nvarchar(255) NULL,
-    [col7] nvarchar(255) NULL,
-    [col8] nvarchar(255) NULL,
-    [col9] nvarchar(255) NULL,
-    [col10] nvarchar(255) NULL,
-    [col11] nvarchar(255) NULL,
-    [col12] nvarchar(255) NULL,
-    [col13] nvarchar(255) NULL,
-    [col14] nvarchar(255) NULL,
-    [col15] nvarchar(255) NULL,
-    [col16] nvarchar(255) NULL,
-    [col17] nvarchar(255) NULL,
-    [col18] nvarchar(255) NULL,
-    [col19] nvarchar(255) NULL,
-    [col20] nvarchar(255) NULL,
-    [col21] nvarchar(255) NULL,
-    [col22] nvarchar(255) NULL,
-    [col23] nvarchar(255) NULL,
-    [col24] nvarchar(255) NULL,
-    [col25] nvarchar(255) NULL,
-    [col26] nvarchar(255) NULL,
-    [col27] nvarchar(255) NULL,
-    [col28] nvarchar(255) NULL,
-    [col29] nvarchar(255) NULL,
-    [col30] nvarchar(255) NULL,
-    [col31] nvarchar(255) NULL,
-    [col32] nvarchar(255) NULL,
-    [lngGVNumber] bigint NULL,
-    [lngWPNumber] bigint NULL,
-    [lngDPNumber] bigint NULL,
-    [lngMSNumber] bigint NULL,
-    [lngSHNumber] bigint NULL,
-    [lngPYNumber] bigint NULL,
-    [lngRCNumber] bigint NULL,
-    [lngPINumber] bigint NULL,
-    [lngBMNumber] bigint NULL,
     [lngInvNumber] bigint NULL,
     [lngSONumber] bigint NULL,
     [lngQuoteNumber] bigint NULL,
+    [lngPINumber] bigint NULL,
     [lngPONumber] bigint NULL,
+    [lngRCNumber] bigint NULL,
+    [lngDPNumber] bigint NULL,
+    [lngJENumber] bigint NULL,
+    [lngCNNumber] bigint NULL,
     [lngDNNumber] bigint NULL,
     [lngRQNumber] bigint NULL,
-    [lngJBNumber] bigint NULL,
-    [lngJENumber] bigint NULL,
-    [lngGLANumber] bigint NULL,
-    [lngBMINumber] bigint NULL,
-    [lngDANumber] bigint NULL,
-    [lngCNNumber] bigint NULL,
+    [lngQuSysNumber] bigint NULL,
+    [lngGVNumber] bigint NULL,
+    [lngTKNumber] bigint NULL,
+    [lngSHNumber] bigint NULL,
+    [lngMSNumber] bigint NULL,
     [lngCRNumber] bigint NULL,
     [lngRFQNumber] bigint NULL,
+    [lngPSNumber] bigint NULL,
+    [lngDANumber] bigint NULL,
+    [lngWONumber] bigint NULL,
+    [lngJBNumber] bigint NULL,
+    [lngWPNumber] bigint NULL,
+    [lngIWONumber] bigint NULL,
+    [lngPYNumber] bigint NULL,
     [lngCBNumber] bigint NULL,
     [lngPRONumber] bigint NULL,
-    [lngIWONumber] bigint NULL,
-    [lngPSNumber] bigint NULL,
-    [lngQuSysNumber] bigint NULL
+    [lngBMNumber] bigint NULL,
+    [lngBMINumber] bigint NULL,
+    [lngATNumber] bigint NULL,
+    [lngRXNumber] bigint NULL,
+    [lngOXNumber] bigint NULL,
+    [lngGLANumber] AS (CAST(0 AS bigint))
+)
+GO
+
+-- The last serviceable item number of the workshop (one row).
+CREATE TABLE [dbo].[tblWSLastIDs] (
+    [lngSINumber] bigint NULL
 )
 GO
 
@@ -5703,60 +5711,57 @@ CREATE TABLE [dbo].[tblManBOM] (
 )
 GO
 
+-- In the order of frmManufactureBOMImportExport's positional INSERT.
 CREATE TABLE [dbo].[tblManBOMCompInv] (
     [lngManBOMID] bigint NULL,
     [strWCCode] nvarchar(100) NULL,
-    [col3] nvarchar(255) NULL,
+    [intLineNo] int NULL,
     [strPartNumber] nvarchar(100) NULL,
     [strLocation] nvarchar(100) NULL,
-    [col6] nvarchar(255) NULL,
-    [col7] nvarchar(255) NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0,
-    [intLineNo] int NULL,
     [strDesc] nvarchar(255) NULL
 )
 GO
 
+-- In the order of frmManufactureBOMImportExport's positional INSERT.
 CREATE TABLE [dbo].[tblManBOMCompLab] (
     [lngManBOMID] bigint NULL,
     [strWCCode] nvarchar(100) NULL,
-    [col3] nvarchar(255) NULL,
+    [intLineNo] int NULL,
     [strLabCode] nvarchar(100) NULL,
     [decVariableHours] decimal(19,4) NULL DEFAULT 0,
     [decVariableRate] decimal(19,4) NULL DEFAULT 0,
     [decSetupHours] decimal(19,4) NULL DEFAULT 0,
     [decSetupRate] decimal(19,4) NULL DEFAULT 0,
     [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
-    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
-    [intLineNo] int NULL
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
+-- In the order of frmManufactureBOMImportExport's positional INSERT.
 CREATE TABLE [dbo].[tblManBOMCompMach] (
     [lngManBOMID] bigint NULL,
     [strWCCode] nvarchar(100) NULL,
-    [col3] nvarchar(255) NULL,
+    [intLineNo] int NULL,
     [strMachCode] nvarchar(100) NULL,
     [decVariableHours] decimal(19,4) NULL DEFAULT 0,
     [decVariableRate] decimal(19,4) NULL DEFAULT 0,
     [decSetupHours] decimal(19,4) NULL DEFAULT 0,
     [decSetupRate] decimal(19,4) NULL DEFAULT 0,
     [decBreakdownHours] decimal(19,4) NULL DEFAULT 0,
-    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0,
-    [intLineNo] int NULL
+    [decBreakdownRate] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
+-- In the order of frmManufactureBOMImportExport's positional INSERT.
 CREATE TABLE [dbo].[tblManBOMCompOverhead] (
     [lngManBOMID] bigint NULL,
     [strWCCode] nvarchar(100) NULL,
-    [col3] nvarchar(255) NULL,
+    [intLineNo] int NULL,
     [intGLNumber] nvarchar(50) NULL,
     [intDept] int NULL,
-    [col6] nvarchar(255) NULL,
-    [decAmount] decimal(19,4) NULL DEFAULT 0,
-    [intLineNo] int NULL,
-    [uidCenterID] uniqueidentifier NULL
+    [uidCenterID] uniqueidentifier NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -5980,6 +5985,7 @@ CREATE TABLE [dbo].[tblManJobTransfer] (
 )
 GO
 
+-- In the order of frmManufactureLabours' positional INSERT.
 CREATE TABLE [dbo].[tblManLabour] (
     [strLabCode] nvarchar(100) NULL,
     [strDesc] nvarchar(255) NULL,
@@ -5989,12 +5995,11 @@ CREATE TABLE [dbo].[tblManLabour] (
     [bitInactive] bit NULL DEFAULT 0,
     [intGLNumber] nvarchar(50) NULL,
     [intDept] int NULL,
-    [uidCenterID] uniqueidentifier NULL,
-    [strType] nvarchar(100) NULL,
-    [strCode] nvarchar(100) NULL
+    [uidCenterID] uniqueidentifier NULL
 )
 GO
 
+-- In the order of frmManufactureMachines' positional INSERT.
 CREATE TABLE [dbo].[tblManMachinery] (
     [strMachCode] nvarchar(100) NULL,
     [strDesc] nvarchar(255) NULL,
@@ -6004,9 +6009,7 @@ CREATE TABLE [dbo].[tblManMachinery] (
     [bitInactive] bit NULL DEFAULT 0,
     [intGLNumber] nvarchar(50) NULL,
     [intDept] int NULL,
-    [uidCenterID] uniqueidentifier NULL,
-    [strType] nvarchar(100) NULL,
-    [strCode] nvarchar(100) NULL
+    [uidCenterID] uniqueidentifier NULL
 )
 GO
 
@@ -6492,14 +6495,13 @@ CREATE TABLE [dbo].[tblOptLineFieldLists] (
 )
 GO
 
+-- In the order of frmCompanyOptions' positional INSERT.
 CREATE TABLE [dbo].[tblOptLineFields] (
     [intModule] int NULL,
     [strField] nvarchar(100) NULL,
     [strCaption] nvarchar(100) NULL,
     [bitMandatory] bit NULL DEFAULT 0,
-    [intType] tinyint NULL,
-    [strProjNumber] nvarchar(100) NULL,
-    [strValue] nvarchar(100) NULL
+    [intType] tinyint NULL
 )
 GO
 
@@ -6579,7 +6581,8 @@ CREATE TABLE [dbo].[tblOrderDoc] (
     [CustomerSignature] nvarchar(100) NULL,
     [bitNewsSubscribed] bit NULL DEFAULT 0,
     [strEmail] nvarchar(255) NULL,
-    [varDocumentSignature] nvarchar(100) NULL
+    [varDocumentSignature] nvarchar(100) NULL,
+    [uidSessionID] uniqueidentifier NULL
 )
 GO
 
@@ -6640,7 +6643,8 @@ CREATE TABLE [dbo].[tblOrderDocDADT] (
     [strLineField9] nvarchar(100) NULL,
     [strLineField10] nvarchar(100) NULL,
     [strLineField11] nvarchar(100) NULL,
-    [strLineField12] nvarchar(100) NULL
+    [strLineField12] nvarchar(100) NULL,
+    [decCOGS] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -6678,6 +6682,7 @@ CREATE TABLE [dbo].[tblOrderDocDADTSerial] (
 )
 GO
 
+-- In the order of frmSalesImportExport's positional INSERT (58 values: ... 0, 0, NEWID(), NULL).
 CREATE TABLE [dbo].[tblOrderDocDT] (
     [strOrdDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
@@ -6733,12 +6738,10 @@ CREATE TABLE [dbo].[tblOrderDocDT] (
     [decItemWeight] decimal(19,4) NULL DEFAULT 0,
     [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
     [bitContainerItem] bit NULL DEFAULT 0,
-    [col55] nvarchar(255) NULL,
-    [col56] nvarchar(255) NULL,
-    [col57] nvarchar(255) NULL,
-    [col58] nvarchar(255) NULL,
+    [bitDelCost] bit NULL DEFAULT 0,
     [intBillingMethod] int NULL,
-    [bitDelCost] bit NULL DEFAULT 0
+    [uidTransactionFieldID] uniqueidentifier NULL,
+    [col58] nvarchar(255) NULL
 )
 GO
 
@@ -7084,31 +7087,31 @@ CREATE TABLE [dbo].[tblParcelType] (
 )
 GO
 
+-- In the order of frmPaymentPlan's positional INSERT, named as frmSales copies a plan (INSERT INTO tblPaymentPlan SELECT ...).
 CREATE TABLE [dbo].[tblPaymentPlan] (
     [strInvDocId] nvarchar(100) NULL,
-    [col2] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [col4] nvarchar(255) NULL,
-    [decPenaltyInterestRate] decimal(19,4) NULL DEFAULT 0,
-    [col6] nvarchar(255) NULL,
-    [col7] nvarchar(255) NULL,
-    [col8] nvarchar(255) NULL,
-    [col9] nvarchar(255) NULL,
+    [Total] decimal(19,4) NULL DEFAULT 0,
+    [InsuranceRate] decimal(19,4) NULL DEFAULT 0,
+    [Deposit] decimal(19,4) NULL DEFAULT 0,
+    [InterestRate] decimal(19,4) NULL DEFAULT 0,
+    [InstallmentPeriod] int NULL,
+    [InstallmentAmount] decimal(19,4) NULL DEFAULT 0,
+    [FirstInstallmentDate] datetime NULL,
+    [LastInstallment] decimal(19,4) NULL DEFAULT 0,
     [decFcPrtn] decimal(19,4) NULL DEFAULT 0,
     [decFcLastPrtn] decimal(19,4) NULL DEFAULT 0,
-    [col12] nvarchar(255) NULL,
-    [col13] nvarchar(255) NULL,
+    [bitPmntContractAlive] bit NULL DEFAULT 0,
+    [decPenaltyInterestRate] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [bitIsForeign] bit NULL DEFAULT 0,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [col17] nvarchar(255) NULL,
-    [col18] nvarchar(255) NULL,
-    [col19] nvarchar(255) NULL,
-    [col20] nvarchar(255) NULL,
-    [col21] nvarchar(255) NULL,
+    [TotalF] decimal(19,4) NULL DEFAULT 0,
+    [InsuranceRateF] decimal(19,4) NULL DEFAULT 0,
+    [DepositF] decimal(19,4) NULL DEFAULT 0,
+    [InstallmentAmountF] decimal(19,4) NULL DEFAULT 0,
+    [LastInstallmentF] decimal(19,4) NULL DEFAULT 0,
     [decFcPrtnF] decimal(19,4) NULL DEFAULT 0,
-    [decFcLastPrtnF] decimal(19,4) NULL DEFAULT 0,
-    [bitPmntContractAlive] bit NULL DEFAULT 0
+    [decFcLastPrtnF] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -7220,7 +7223,13 @@ CREATE TABLE [dbo].[tblPOSDr] (
     [strDrawerName] nvarchar(255) NULL,
     [intDept] int NULL,
     [intAccReceipt] int NULL,
-    [strPEDId] nvarchar(100) NULL
+    [strPEDId] nvarchar(100) NULL,
+    [strDrawerGroup] nvarchar(100) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strLocName] nvarchar(255) NULL,
+    [decPettyCash] decimal(19,4) NULL DEFAULT 0,
+    [intOverShortAcct] nvarchar(50) NULL,
+    [intOfflineTerminalId] int NULL
 )
 GO
 
@@ -7231,7 +7240,8 @@ CREATE TABLE [dbo].[tblPOSDrsCLSP] (
 GO
 
 CREATE TABLE [dbo].[tblPOSDrsDT] (
-    [strInvDocID] nvarchar(100) NULL
+    [strInvDocID] nvarchar(100) NULL,
+    [uidSessionID] uniqueidentifier NULL
 )
 GO
 
@@ -7673,7 +7683,28 @@ CREATE TABLE [dbo].[tblSalesPersons] (
     [strSalesName] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
     [bitIsWorkshopTechnician] bit NULL DEFAULT 0,
-    [decYTDSales] decimal(19,4) NULL DEFAULT 0
+    [decYTDSales] decimal(19,4) NULL DEFAULT 0,
+    [uID] uniqueidentifier NULL,
+    [strStreet1] nvarchar(100) NULL,
+    [strStreet2] nvarchar(100) NULL,
+    [strCity] nvarchar(100) NULL,
+    [strProvince] nvarchar(100) NULL,
+    [strPostal] nvarchar(50) NULL,
+    [strCountry] nvarchar(100) NULL,
+    [strCountryCode] nvarchar(10) NULL,
+    [strPhone] nvarchar(50) NULL,
+    [strCellPhone] nvarchar(50) NULL,
+    [strFax] nvarchar(50) NULL,
+    [strEmail] nvarchar(255) NULL,
+    [strFacebook] nvarchar(255) NULL,
+    [strSkype] nvarchar(255) NULL,
+    [strLinkedIn] nvarchar(255) NULL,
+    [strNotes] nvarchar(max) NULL,
+    [dteSince] datetime NULL,
+    [dteUpdated] datetime NULL,
+    [bitGrossProfit] bit NULL DEFAULT 0,
+    [bitPaidInvoices] bit NULL DEFAULT 0,
+    [imgPicture] varbinary(max) NULL
 )
 GO
 
@@ -7899,11 +7930,12 @@ CREATE TABLE [dbo].[tblTax] (
 )
 GO
 
+-- In the order of frmPaymentsVATTrans' positional INSERT; the amount allocated to date is the allocated amount.
 CREATE TABLE [dbo].[tblTaxAllocations] (
     [lngTaxID] bigint NULL,
     [decAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
     [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
-    [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0
+    [decAllocatedAmtToDate] AS ([decAllocatedAmt])
 )
 GO
 
@@ -17811,7 +17843,13 @@ CREATE TABLE [dbo].[tblOfflineInvoiceDT] (
     [strInvoiceData] nvarchar(max) NULL,
     [intSyncStatus] int NULL DEFAULT 0,
     [strErrorMessage] nvarchar(max) NULL,
-    [dteCreated] datetime NULL
+    [dteCreated] datetime NULL,
+    [intSyncErrorCode] int NULL,
+    [strSyncDocID] nvarchar(100) NULL,
+    [intSyncErrorType] int NULL,
+    [bitRequiredAdminAction] bit NULL DEFAULT 0,
+    [strDisplayErrorMessage] nvarchar(max) NULL,
+    [intSyncAttempts] int NULL DEFAULT 0
 )
 GO
 
@@ -18321,13 +18359,6 @@ CREATE TABLE [dbo].[tblPOSDrsGroupSec] (
     [strUserName] nvarchar(100) NOT NULL,
     CONSTRAINT [PK_tblPOSDrsGroupSec] PRIMARY KEY ([strDrawerGroup], [strUserName])
 )
-GO
-
--- Columns the POS drawer screens keep (not in the tables' CREATE above; a new company gets them here)
-ALTER TABLE [dbo].[tblPOSDrs] ADD [intProfileMenuId] int NULL, [intShortcutbarId] int NULL
-GO
-
-ALTER TABLE [dbo].[tblPOSDr] ADD [strDrawerGroup] nvarchar(100) NULL
 GO
 
 -- ===================== Bulk label printing (010 DAL.17, 001 ucBatchLabelPrinting) =====================
@@ -19438,15 +19469,14 @@ CREATE TABLE [dbo].[tblOfflineReceiptsDT] (
     [strReceiptActionType] nvarchar(50) NULL,
     [intSyncStatus] int NULL DEFAULT 0,
     [strErrorMessage] nvarchar(max) NULL,
-    [dteCreated] datetime NULL
+    [dteCreated] datetime NULL,
+    [intSyncErrorCode] int NULL,
+    [strSyncDocID] nvarchar(100) NULL,
+    [intSyncErrorType] int NULL,
+    [bitRequiredAdminAction] bit NULL DEFAULT 0,
+    [strDisplayErrorMessage] nvarchar(max) NULL,
+    [intSyncAttempts] int NULL DEFAULT 0
 )
-GO
-
--- The drawer session a POS document or receipt went into; the receipt a bank deposit took in
-ALTER TABLE [dbo].[tblPOSDrsDT] ADD [uidSessionID] uniqueidentifier NULL
-GO
-
-ALTER TABLE [dbo].[tblDepositsCK] ADD [lngCustPayID] bigint NULL
 GO
 
 -- ===================== Department reports (010 DAL.Reports/ListingGL/GLTrial/GLGenerals/BudgetRpt/29, 001 ucRptList*Dept, ucRptGLGeneralDpt) =====================
@@ -19865,13 +19895,6 @@ BEGIN
     WHERE r.[RowNum] > (ISNULL(@SQGroupNumber, 1) - 1) * 100 AND r.[RowNum] <= ISNULL(@SQGroupNumber, 1) * 100
     ORDER BY r.[RowNum];
 END
-GO
-
--- The POS document forms (FormsSets in 008): one form column per POS document type in tblForms and
--- one printer column in tblFormsP; strPOSCD sits where clFormsSets reads it (tblForms 91, tblFormsP 64).
-ALTER TABLE [dbo].[tblForms] ADD [strPOSSO] nvarchar(100) NULL, [strPOSCD] nvarchar(100) NULL, [strPOSSQ] nvarchar(100) NULL, [strPOSLB] nvarchar(100) NULL, [strPOSDE] nvarchar(100) NULL, [strPOSMR] nvarchar(100) NULL, [strPOSVP] nvarchar(100) NULL, [strPOSRC] nvarchar(100) NULL, [strPOSRCCopy] nvarchar(100) NULL
-GO
-ALTER TABLE [dbo].[tblFormsP] ADD [strPOSSO] nvarchar(100) NULL, [strPOSSQ] nvarchar(100) NULL, [strPOSLB] nvarchar(100) NULL, [strPOSCD] nvarchar(100) NULL, [strPOSDE] nvarchar(100) NULL, [strPOSMR] nvarchar(100) NULL, [strPOSVP] nvarchar(100) NULL, [strPOSRC] nvarchar(100) NULL, [strPOSRCCopy] nvarchar(100) NULL
 GO
 
 CREATE TABLE [dbo].[tblPOSDrsDrop] (
@@ -21267,8 +21290,6 @@ CREATE TABLE [dbo].[tblWSServiceableItemImg] (
     [IsDefaultImage] bit NULL DEFAULT 0
 )
 GO
-ALTER TABLE [dbo].[tblLastIDs] ADD [lngSINumber] bigint NULL
-GO
 
 CREATE TABLE [dbo].[tblOfflineDrawersDT] (
     [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -21283,13 +21304,6 @@ CREATE TABLE [dbo].[tblOfflineDrawersDT] (
     [strDisplayErrorMessage] nvarchar(max) NULL,
     [dteCreated] datetime NULL
 )
-GO
-
--- A drawer's customer, location, petty cash, over/short account and terminal; a session's cash tender and who assigned it
-ALTER TABLE [dbo].[tblPOSDr] ADD [strCustName] nvarchar(255) NULL, [strLocName] nvarchar(255) NULL, [decPettyCash] decimal(19,4) NULL DEFAULT 0, [intOverShortAcct] nvarchar(50) NULL, [intOfflineTerminalId] int NULL
-GO
-
-ALTER TABLE [dbo].[tblPOSDrs] ADD [strCashTender] nvarchar(100) NULL, [bitAllowChangeUsers] bit NULL DEFAULT 0, [strCreateUser] nvarchar(100) NULL
 GO
 
 -- ===================== Attached documents (009 FileIcons / PODFileIcons) =====================
@@ -21481,27 +21495,6 @@ CREATE TABLE [dbo].[tblOfflineChangeUserDT] (
     [strErrorMessage] nvarchar(max) NULL,
     [dteCreated] datetime NULL
 )
-GO
-
--- Why a terminal's kept sale or receipt could not be sent on
-ALTER TABLE [dbo].[tblOfflineInvoiceDT] ADD [intSyncErrorCode] int NULL, [strSyncDocID] nvarchar(100) NULL, [intSyncErrorType] int NULL, [bitRequiredAdminAction] bit NULL DEFAULT 0, [strDisplayErrorMessage] nvarchar(max) NULL, [intSyncAttempts] int NULL DEFAULT 0
-GO
-
-ALTER TABLE [dbo].[tblOfflineReceiptsDT] ADD [intSyncErrorCode] int NULL, [strSyncDocID] nvarchar(100) NULL, [intSyncErrorType] int NULL, [bitRequiredAdminAction] bit NULL DEFAULT 0, [strDisplayErrorMessage] nvarchar(max) NULL, [intSyncAttempts] int NULL DEFAULT 0
-GO
-
--- The e-mail a POS invoice went to; a customer's tax payer number; the drawer session a lay-by was taken in
-ALTER TABLE [dbo].[tblInvoiceDoc] ADD [strEmail] nvarchar(255) NULL, [bitNewsSubscribed] bit NULL DEFAULT 0
-GO
-
-ALTER TABLE [dbo].[tblCustomers] ADD [strCustomerTPIN] nvarchar(100) NULL
-GO
-
-ALTER TABLE [dbo].[tblOrderDoc] ADD [uidSessionID] uniqueidentifier NULL
-GO
-
--- An installment plan's terms (tblPaymentPlan holds one plan per invoice)
-ALTER TABLE [dbo].[tblPaymentPlan] ADD [strCustName] nvarchar(255) NULL, [intInstallmentPeriod] int NULL, [decDeposit] decimal(19,4) NULL DEFAULT 0, [dteFirstInstallmentDate] datetime NULL, [decInstallmentAmount] decimal(19,4) NULL DEFAULT 0, [decLastInstallment] decimal(19,4) NULL DEFAULT 0, [decInterestRate] decimal(19,4) NULL DEFAULT 0, [decInsuranceRate] decimal(19,4) NULL DEFAULT 0, [decTotal] decimal(19,4) NULL DEFAULT 0
 GO
 
 -- ===================== Pickers of the main program (001 frmCustomerPickerNew, frmVendorPickerNew, frmEmployeePicker) =====================
@@ -22181,15 +22174,7 @@ BEGIN
 END
 GO
 
--- A sales person's details (SalesPersonEntity) and the id its commission scale is kept under
-ALTER TABLE [dbo].[tblSalesPersons] ADD [uID] uniqueidentifier NULL, [strStreet1] nvarchar(100) NULL, [strStreet2] nvarchar(100) NULL, [strCity] nvarchar(100) NULL, [strProvince] nvarchar(100) NULL, [strPostal] nvarchar(50) NULL, [strCountry] nvarchar(100) NULL, [strCountryCode] nvarchar(10) NULL, [strPhone] nvarchar(50) NULL, [strCellPhone] nvarchar(50) NULL, [strFax] nvarchar(50) NULL, [strEmail] nvarchar(255) NULL, [strFacebook] nvarchar(255) NULL, [strSkype] nvarchar(255) NULL, [strLinkedIn] nvarchar(255) NULL, [strNotes] nvarchar(max) NULL, [dteSince] datetime NULL, [dteUpdated] datetime NULL, [bitGrossProfit] bit NULL DEFAULT 0, [bitPaidInvoices] bit NULL DEFAULT 0, [imgPicture] varbinary(max) NULL
-GO
-
--- The Kenya eTIMS / control unit connection (EFDRegisterConfigKenyaEntity, one row) and the Uganda
--- EFRIS device settings (UgandaEFRISTransactionHelperEntity, one row).
-ALTER TABLE [dbo].[tblEFDRegisterConfigKenya] ADD [strPassword] nvarchar(255) NULL, [strIPAddress] nvarchar(100) NULL, [intPort] int NULL, [strSerialNumber] nvarchar(100) NULL, [strKenyaBranchId] nvarchar(100) NULL, [strCUPin] nvarchar(100) NULL, [strKenyaBasicAuthKey] nvarchar(255) NULL, [strKenyaInvoicePIN] nvarchar(100) NULL, [strKenyaConnectionURL] nvarchar(255) NULL
-GO
-
+-- The Uganda EFRIS device settings (UgandaEFRISTransactionHelperEntity, one row).
 CREATE TABLE [dbo].[tblEFRISRegisterConfigUganda] (
     [interfaceCode] nvarchar(100) NULL,
     [selectedInvoiceKind] nvarchar(100) NULL,
@@ -22306,10 +22291,6 @@ BEGIN
           AND h.[dteJournalDate] >= CAST(@SQStart AS date) AND h.[dteJournalDate] < DATEADD(day, 1, CAST(@SQEnd AS date))
         ORDER BY h.[dteJournalDate], h.[strInvDocID], d.[intLineNo];
 END
-GO
-
--- The interest invoice an interest billing run made
-ALTER TABLE [dbo].[tblIntBillTracking] ADD [strDocNumber] nvarchar(100) NULL
 GO
 
 -- ===================== Project claim statements (001 frmRptPrjClaimStatements) =====================
@@ -22479,10 +22460,6 @@ AS
         (SELECT SUM(ISNULL(d.[decAmount], 0)) FROM [dbo].[tblInvIntReqDocDT] d INNER JOIN [dbo].[tblInvIntReqDoc] h ON h.[strInvIntReqDocID] = d.[strInvIntReqDocID]
          WHERE ISNULL(NULLIF(d.[strEmpNumber], ''), h.[strEmpNumber]) = m.[strVendorEmpName] AND YEAR(h.[dteJournalDate]) = YEAR(GETDATE()) AND MONTH(h.[dteJournalDate]) = MONTH(GETDATE())) AS [Total_For_Month]
     FROM [dbo].[vw_IR_Employee_Monthly] m
-GO
-
--- The cost a delivery advice line took out of stock
-ALTER TABLE [dbo].[tblOrderDocDADT] ADD [decCOGS] decimal(19,4) NULL DEFAULT 0
 GO
 
 -- ===================== Inventory ledger by location (001 frmRptInvLedgerLoc) =====================
@@ -23008,12 +22985,6 @@ CREATE TABLE [dbo].[tblESDUserMapping] (
 )
 GO
 
-ALTER TABLE [dbo].[tblInvItemTax] ADD [decMinTaxAmount] decimal(19,4) NULL, [strAffectedTaxCodes] nvarchar(max) NULL, [strOverridingTaxCode] nvarchar(100) NULL
-GO
-
-ALTER TABLE [dbo].[tblTaxCodes] ADD [bitRequiresOrderNumber] bit NULL DEFAULT 0, [strReferenceLabel] nvarchar(100) NULL, [bitSetLength] bit NULL DEFAULT 0, [intMinLength] int NULL, [intMaxLength] int NULL, [bitValidateCharacters] bit NULL DEFAULT 0, [intValidationCharacterType] int NULL
-GO
-
 -- ===================== Work order explosion (001 frmInvWorkOrdersExplode) =====================
 -- The sub-assemblies to build for a work order: each entry of @SQPartLocQty ("part#L#location#Q#
 -- quantity", comma separated) and, level by level, the sub-assemblies in their bills of materials
@@ -23059,4 +23030,21 @@ CREATE TABLE [dbo].[tblYodleeBanks] (
     [CountryISOCode] nvarchar(10) NULL,
     [IsHome] bit NULL DEFAULT 0
 )
+GO
+
+-- The stock count files waiting to be imported (WmsImportEntity: the file's name and content).
+CREATE TABLE [dbo].[tblWmsImport] (
+    [strFileName] nvarchar(255) NOT NULL PRIMARY KEY,
+    [imgFile] varbinary(max) NULL
+)
+GO
+
+-- The Workshop work-in-progress link of the linked accounts (001 names bitLinkWorkshopWIP with the
+-- other link flags), this year and last.
+IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblAccounts' AND COLUMN_NAME = 'bitLinkWorkshopWIP')
+    ALTER TABLE [dbo].[tblAccounts] ADD [bitLinkWorkshopWIP] bit NULL DEFAULT 0
+GO
+
+IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblAccountsLY' AND COLUMN_NAME = 'bitLinkWorkshopWIP')
+    ALTER TABLE [dbo].[tblAccountsLY] ADD [bitLinkWorkshopWIP] bit NULL DEFAULT 0
 GO
