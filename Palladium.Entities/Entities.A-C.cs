@@ -1277,10 +1277,10 @@ namespace Palladium.Entities
     {
         private string _comment;
         public string Comment { get => _comment; set => Set(ref _comment, value); }
-        private int _credits;
-        public int Credits { get => _credits; set => Set(ref _credits, value); }
-        private string _debits;
-        public string Debits { get => _debits; set => Set(ref _debits, value); }
+        private decimal _credits;
+        public decimal Credits { get => _credits; set => Set(ref _credits, value); }
+        private decimal _debits;
+        public decimal Debits { get => _debits; set => Set(ref _debits, value); }
         private Guid _centerID;
         public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private long _jourID;

@@ -317,6 +317,8 @@ namespace Palladium.Entities
         public bool IsVisible { get => _isVisible; set => Set(ref _isVisible, value); }
         private string _lineDesc;
         public string LineDesc { get => _lineDesc; set => Set(ref _lineDesc, value); }
+        private bool _isReadOnly;
+        public bool IsReadOnly { get => _isReadOnly; set => Set(ref _isReadOnly, value); }
     }
 
     public partial class InvDocDTBinEntity : BaseEntity

@@ -4,7 +4,7 @@ namespace Palladium.Common.Helpers
     /// The C# name of the settings library's exception of the same name: a report or mail that
     /// finds no rows (or no company options) stops with it, and the error dialog shows it as such.
     /// </summary>
-    public class NoDataFoundException : NorreLio.Palladium.Common.Settings.NoDataFoundException
+    internal class NoDataFoundException : NorreLio.Palladium.Common.Settings.NoDataFoundException
     {
         public NoDataFoundException()
             : base("No data was found for your selection.")
@@ -18,7 +18,7 @@ namespace Palladium.Common.Helpers
     }
 
     /// <summary>Sending through the company's mail server failed; the inner exception says why.</summary>
-    public class MailMailServerException : NorreLio.Palladium.Common.Settings.MailMailServerException
+    internal class MailMailServerException : NorreLio.Palladium.Common.Settings.MailMailServerException
     {
         public MailMailServerException(string message)
             : base(message)
@@ -32,7 +32,7 @@ namespace Palladium.Common.Helpers
     }
 
     /// <summary>Handing a mail to Outlook failed; the inner exception says why.</summary>
-    public class MailOutlookException : NorreLio.Palladium.Common.Settings.MailOutlookException
+    internal class MailOutlookException : NorreLio.Palladium.Common.Settings.MailOutlookException
     {
         public MailOutlookException(string message, System.Exception innerException)
             : base(message, innerException)

@@ -4,7 +4,7 @@ namespace Palladium.Common.Helpers
     /// The C# callers' name for the settings library's exception of the same name: one thrown here
     /// is caught as that one and shown by the error dialog with its title and remedy.
     /// </summary>
-    public class InvalidUserOperationException : NorreLio.Palladium.Common.Settings.InvalidUserOperationException
+    internal class InvalidUserOperationException : NorreLio.Palladium.Common.Settings.InvalidUserOperationException
     {
         public InvalidUserOperationException(string message)
             : base(message)
@@ -13,7 +13,7 @@ namespace Palladium.Common.Helpers
     }
 
     /// <summary>The SMS gateway refused a send or its settings are wrong.</summary>
-    public class SMSGatewayException : NorreLio.Palladium.Common.Settings.SMSGatewayException
+    internal class SMSGatewayException : NorreLio.Palladium.Common.Settings.SMSGatewayException
     {
         public SMSGatewayException(string message)
             : base(message)

@@ -23048,3 +23048,13 @@ GO
 IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblAccountsLY' AND COLUMN_NAME = 'bitLinkWorkshopWIP')
     ALTER TABLE [dbo].[tblAccountsLY] ADD [bitLinkWorkshopWIP] bit NULL DEFAULT 0
 GO
+
+-- A centre template's lines: the centre and its percentage, read by position after strTemplate
+-- (001 frmCentersAllocMenu: column 1 the centre, column 2 the percent).
+IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblCentersTDT' AND COLUMN_NAME = 'uidCenterID')
+    ALTER TABLE [dbo].[tblCentersTDT] ADD [uidCenterID] uniqueidentifier NULL
+GO
+
+IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblCentersTDT' AND COLUMN_NAME = 'decPercent')
+    ALTER TABLE [dbo].[tblCentersTDT] ADD [decPercent] decimal(19,4) NULL DEFAULT 0
+GO

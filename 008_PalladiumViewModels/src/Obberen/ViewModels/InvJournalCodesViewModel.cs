@@ -540,7 +540,7 @@ namespace Palladium.ViewModels
 
                 // With VPN mode on, the list is reloaded after a change. Otherwise no reload
                 // happens here.
-                if (NorreLio.Obberen.Common.Settings.mSysVariables.PL_VPNModeOn)
+                if (NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn)
                 {
                     GetAllInvJournalCodes();
                 }
@@ -644,7 +644,7 @@ namespace Palladium.ViewModels
                 {
                     CloseAddForm();
 
-                    if (NorreLio.Obberen.Common.Settings.mSysVariables.PL_VPNModeOn)
+                    if (NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn)
                     {
                         GetAllInvJournalCodes();
                     }
@@ -668,7 +668,7 @@ namespace Palladium.ViewModels
                     return;
                 }
 
-                MessageBoxResult messageBoxResult = MessageBox.Show(Obberen.Common.Shared.SystemVariables.Deleteconfirmation, Obberen.Common.Shared.SystemVariables.ApplicationProductName, System.Windows.MessageBoxButton.YesNo, MessageBoxImage.Question);
+                MessageBoxResult messageBoxResult = MessageBox.Show(Palladium.Common.Shared.SystemVariables.Deleteconfirmation, Palladium.Common.Shared.SystemVariables.ApplicationProductName, System.Windows.MessageBoxButton.YesNo, MessageBoxImage.Question);
 
                 // Only an explicit No cancels the delete; any other result goes ahead.
                 if (messageBoxResult == MessageBoxResult.No)
@@ -677,7 +677,7 @@ namespace Palladium.ViewModels
                 }
 
                 await _invJournalCodesDB.DeleteInvJournal(_selectedJournalCodeData.PartNumber);
-                if (NorreLio.Obberen.Common.Settings.mSysVariables.PL_VPNModeOn)
+                if (NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn)
                 {
                     GetAllInvJournalCodes();
                 }
@@ -720,7 +720,7 @@ namespace Palladium.ViewModels
                         JournalCodeList = new ObservableCollection<InvJournalCodesEntity>(_journalCodeListAll.Where(p => p.IsInactive == false));
                     }
                     //sort order
-                    JournalCodeList = Obberen.Common.Shared.SystemVariables.PL_InvSortDescription ? new ObservableCollection<InvJournalCodesEntity>(JournalCodeList.OrderBy(i => i.Description)) : new ObservableCollection<InvJournalCodesEntity>(JournalCodeList.OrderBy(i => i.PartNumber));
+                    JournalCodeList = Palladium.Common.Shared.SystemVariables.PL_InvSortDescription ? new ObservableCollection<InvJournalCodesEntity>(JournalCodeList.OrderBy(i => i.Description)) : new ObservableCollection<InvJournalCodesEntity>(JournalCodeList.OrderBy(i => i.PartNumber));
 
                     if (!string.IsNullOrEmpty(searchText))
                     {

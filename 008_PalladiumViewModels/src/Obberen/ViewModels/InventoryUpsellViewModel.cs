@@ -29,7 +29,7 @@ namespace Palladium.ViewModels
         #endregion
 
         #region Variables
-        private string _selectAllText = Obberen.Common.Shared.SystemVariables.SelectAll;
+        private string _selectAllText = Palladium.Common.Shared.SystemVariables.SelectAll;
 
         private bool _isCheckAll;
 
@@ -108,13 +108,13 @@ namespace Palladium.ViewModels
                 {
                     return;
                 }
-                if (SelectAllText == Obberen.Common.Shared.SystemVariables.SelectAll)
+                if (SelectAllText == Palladium.Common.Shared.SystemVariables.SelectAll)
                 {
                     foreach (InvUpsellEntity item in InventoryUpsellList.Where(i => !string.IsNullOrEmpty(i.PartNumber)))
                     {
                         item.IsSelected = true;
                     }
-                    SelectAllText = Obberen.Common.Shared.SystemVariables.RemoveAll;
+                    SelectAllText = Palladium.Common.Shared.SystemVariables.RemoveAll;
                 }
                 else
                 {
@@ -122,7 +122,7 @@ namespace Palladium.ViewModels
                     {
                         item.IsSelected = false;
                     }
-                    SelectAllText = Obberen.Common.Shared.SystemVariables.SelectAll;
+                    SelectAllText = Palladium.Common.Shared.SystemVariables.SelectAll;
                 }
             }
             catch (Exception ex)

@@ -379,7 +379,7 @@ namespace Palladium.ViewModels.ControlPanel
             SelectAllCommand = new RelayCommand(SelectAllAccounts);
 
             //Enable or disable add new button
-            if (_showLastYear == true || Obberen.Common.Shared.SystemVariables.GLAccounts == false)
+            if (_showLastYear == true || Palladium.Common.Shared.SystemVariables.GLAccounts == false)
             {
                 IsNewEnabled = false;
             }
@@ -389,19 +389,19 @@ namespace Palladium.ViewModels.ControlPanel
             }
 
             //If departments are not used
-            if (Obberen.Common.Shared.SystemVariables.PL_DepartmentsEnabled == false)
+            if (Palladium.Common.Shared.SystemVariables.PL_DepartmentsEnabled == false)
             {
                 ShowDepartments = false;
             }
 
             //If multicurrency is not used
-            if (Obberen.Common.Shared.SystemVariables.PL_MulticurrencyEnabled == false)
+            if (Palladium.Common.Shared.SystemVariables.PL_MulticurrencyEnabled == false)
             {
                 _showForeignCurrency = "";
             }
 
             //If currency code passed in is the home currency code
-            if (string.Compare(_showForeignCurrency, Obberen.Common.Shared.SystemVariables.PL_HomeCurrencyCode) == 0)
+            if (string.Compare(_showForeignCurrency, Palladium.Common.Shared.SystemVariables.PL_HomeCurrencyCode) == 0)
             {
                 _showForeignCurrency = "";
             }
@@ -559,8 +559,8 @@ namespace Palladium.ViewModels.ControlPanel
                 if (DepartmentRequired == mEnums.PL_DepartmentReq.Yes && SelectedDepartmentEntity.Department.Contains(" - "))
                 {
                     if
-                        (System.Windows.Forms.MessageBox.Show(Obberen.Common.Shared.SystemVariables.DepartmentNotSelected,
-                        Obberen.Common.Shared.SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.YesNo,
+                        (System.Windows.Forms.MessageBox.Show(Palladium.Common.Shared.SystemVariables.DepartmentNotSelected,
+                        Palladium.Common.Shared.SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.YesNo,
                         System.Windows.Forms.MessageBoxIcon.Question) != System.Windows.Forms.DialogResult.Yes)
                     {
                         if (eventCloseListForm != null)
@@ -706,7 +706,7 @@ namespace Palladium.ViewModels.ControlPanel
                     GLNumberColumnWidth = 140;
                 }
                 bool IsShowAllCurrency = false;
-                string HomeCurrency = Obberen.Common.Shared.SystemVariables.PL_HomeCurrencyCode;
+                string HomeCurrency = Palladium.Common.Shared.SystemVariables.PL_HomeCurrencyCode;
 
                 //Check security first
                 AccountSecurity security = new AccountSecurity();
@@ -765,7 +765,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
                 else
                 {
-                    CurrencyCode = Obberen.Common.Shared.SystemVariables.PL_HomeCurrencyCode;
+                    CurrencyCode = Palladium.Common.Shared.SystemVariables.PL_HomeCurrencyCode;
                 }
 
                 // Null codes are turned into empty strings so the data layer always receives a
@@ -793,14 +793,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllAccountsCY(
                                                AccessCheck, IsShowAllCurrency,
-                                               Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                               Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllAccountsLY(
                                                               AccessCheck, IsShowAllCurrency,
-                                                              Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                              Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -809,13 +809,13 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllAccountsAllCurrencyCY(
                                                                             AccessCheck,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllAccountsAllCurrencyLY(AccessCheck,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -824,14 +824,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAssetAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAssetAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -840,14 +840,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetEquityAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetEquityAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -856,14 +856,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetExpenseAccountsCY(
                                                                                    AccessCheck, IsShowAllCurrency,
-                                                                                   Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                                   Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetExpenseAccountsLY(
                                                                                     AccessCheck, IsShowAllCurrency,
-                                                                                    Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                                    Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -872,14 +872,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetLiabilityAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetLiabilityAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -888,14 +888,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetRevenueAccountsCY(
                                                                                 AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetRevenueAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -904,14 +904,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllNoLinkedAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllNoLinkedAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -920,14 +920,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetRevenueExpenseAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetRevenueExpenseAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -936,14 +936,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetInventoryAssetsAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetInventoryAssetsAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -952,14 +952,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllGLEntryAccountsCY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllGLEntryAccountsLY(
                                                                             AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -968,14 +968,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetReconOnlyCY(
                                                                             AccessCheck,
-                                                                           Obberen.Common.Shared.SystemVariables.UserName);
+                                                                           Palladium.Common.Shared.SystemVariables.UserName);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetReconOnlyLY(
                                                                             AccessCheck,
-                                                                           Obberen.Common.Shared.SystemVariables.UserName);
+                                                                           Palladium.Common.Shared.SystemVariables.UserName);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -984,14 +984,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetPaymentAccountsCY(
                                                                            AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetPaymentAccountsLY(
                                                                            AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1000,14 +1000,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetReceiptsAccountsCY(
                                                                            AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetReceiptsAccountsLY(
                                                                            AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1016,14 +1016,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetBankAccountsCY(
                                                                       AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetBankAccountsLY(
                                                                       AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency, ForeignCurrencyRevaluation, IsGridAccount, GridAccountList, RevaluationDate);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1032,14 +1032,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetPaymentsDirectAccountsCY(
                                                                 AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetPaymentsDirectAccountsLY(
                                                                 AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1048,14 +1048,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetBankTransferAccountsCY(
                                                                  AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetBankTransferAccountsLY(
                                                                  AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1064,14 +1064,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAssetLiabilityNoBankAccountsCY(
                                                                  AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAssetLiabilityNoBankAccountsLY(
                                                                 AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1080,14 +1080,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetVATAccountsCY(
                                                                  AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetVATAccountsLY(
                                                                  AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1096,14 +1096,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetPOSClearingAccountsCY(
                                                                 AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetPOSClearingAccountsLY(
                                                                 AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1112,14 +1112,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetLandedCostAccountsCY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetLandedCostAccountsLY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1128,14 +1128,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetServiceSetsAccountsCY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetServiceSetsAccountsLY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1144,14 +1144,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllAcctsNoBankAccountsCY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllAcctsNoBankAccountsLY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;
@@ -1160,14 +1160,14 @@ namespace Palladium.ViewModels.ControlPanel
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllGLEntryNoBankAccountsCY(
                                                                AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         else
                         {
                             IEnumerable<AccountPickerDisplayEntity> records = await _accountPickerdb.GetAllGLEntryNoBankAccountsLY(
                                                               AccessCheck, IsShowAllCurrency,
-                                                                            Obberen.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
+                                                                            Palladium.Common.Shared.SystemVariables.UserName, CurrencyCode, HomeCurrency);
                             AccountPickerDisplayEntities = new ObservableCollection<AccountPickerDisplayEntity>(records);
                         }
                         break;

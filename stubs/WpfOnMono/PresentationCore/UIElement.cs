@@ -1,0 +1,43 @@
+// Stand-in for PresentationCore (WPF) under Mono, which has no WPF: only the types that classes of
+// the program derive from or hold, so those classes load and their WinForms code runs. WPF elements
+// cannot be shown here; the program's own error handling takes over where it tries.
+namespace System.Windows
+{
+    public class UIElement : Media.Visual
+    {
+    }
+}
+
+namespace System.Windows.Media
+{
+    public abstract class Visual : DependencyObject
+    {
+    }
+}
+
+namespace System.Windows
+{
+    public sealed class RoutedEvent
+    {
+        public RoutedEvent(string name)
+        {
+            Name = name;
+        }
+
+        public string Name { get; }
+    }
+
+    public class RoutedEventArgs : EventArgs
+    {
+    }
+
+    public delegate void RoutedEventHandler(object sender, RoutedEventArgs e);
+
+    public static class EventManager
+    {
+        // No WPF element is ever created here, so a class handler is never called.
+        public static void RegisterClassHandler(Type classType, RoutedEvent routedEvent, Delegate handler, bool handledEventsToo)
+        {
+        }
+    }
+}

@@ -1,0 +1,210 @@
+// The further PresentationFramework types that classes of the program derive from or hold: types only, so
+// those classes load under Mono (see the other file here).
+
+namespace System.Windows
+{
+    public struct CornerRadius
+    {
+    }
+
+    public class DataTemplate : global::System.Windows.FrameworkTemplate
+    {
+    }
+
+    public class FrameworkContentElement : global::System.Windows.ContentElement
+    {
+    }
+
+    public class FrameworkTemplate : global::System.Windows.Threading.DispatcherObject
+    {
+    }
+
+    public enum HorizontalAlignment
+    {
+    }
+
+    public enum MessageBoxResult
+    {
+    }
+
+    public class Style : global::System.Windows.Threading.DispatcherObject
+    {
+    }
+}
+
+namespace System.Windows.Controls
+{
+    public class Button : global::System.Windows.Controls.Primitives.ButtonBase
+    {
+    }
+
+    public enum CharacterCasing
+    {
+    }
+
+    public class CheckBox : global::System.Windows.Controls.Primitives.ToggleButton
+    {
+    }
+
+    public enum ClickMode
+    {
+    }
+
+    public class ColumnDefinition : global::System.Windows.Controls.DefinitionBase
+    {
+    }
+
+    public class ComboBox : global::System.Windows.Controls.Primitives.Selector
+    {
+    }
+
+    public class ContextMenu : global::System.Windows.Controls.Primitives.MenuBase
+    {
+    }
+
+    public class ControlTemplate : global::System.Windows.FrameworkTemplate
+    {
+    }
+
+    public class DataGrid : global::System.Windows.Controls.Primitives.MultiSelector
+    {
+    }
+
+    public class Decorator : global::System.Windows.FrameworkElement
+    {
+    }
+
+    public class DefinitionBase : global::System.Windows.FrameworkContentElement
+    {
+    }
+
+    public class Grid : global::System.Windows.Controls.Panel
+    {
+    }
+
+    public class HeaderedContentControl : global::System.Windows.Controls.ContentControl
+    {
+    }
+
+    public class HeaderedItemsControl : global::System.Windows.Controls.ItemsControl
+    {
+    }
+
+    public class Image : global::System.Windows.FrameworkElement
+    {
+    }
+
+    public class InkCanvas : global::System.Windows.FrameworkElement
+    {
+    }
+
+    public class ItemsControl : global::System.Windows.Controls.Control
+    {
+    }
+
+    public class ItemsPanelTemplate : global::System.Windows.FrameworkTemplate
+    {
+    }
+
+    public class Label : global::System.Windows.Controls.ContentControl
+    {
+    }
+
+    public class ListBox : global::System.Windows.Controls.Primitives.Selector
+    {
+    }
+
+    public class ListView : global::System.Windows.Controls.ListBox
+    {
+    }
+
+    public class MenuItem : global::System.Windows.Controls.HeaderedItemsControl
+    {
+    }
+
+    public class Panel : global::System.Windows.FrameworkElement
+    {
+    }
+
+    public class ProgressBar : global::System.Windows.Controls.Primitives.RangeBase
+    {
+    }
+
+    public class RadioButton : global::System.Windows.Controls.Primitives.ToggleButton
+    {
+    }
+
+    public class RowDefinition : global::System.Windows.Controls.DefinitionBase
+    {
+    }
+
+    public enum ScrollBarVisibility
+    {
+    }
+
+    public enum SelectionMode
+    {
+    }
+
+    public class StackPanel : global::System.Windows.Controls.Panel
+    {
+    }
+
+    public class TabControl : global::System.Windows.Controls.Primitives.Selector
+    {
+    }
+
+    public class TabItem : global::System.Windows.Controls.HeaderedContentControl
+    {
+    }
+
+    public class TextBlock : global::System.Windows.FrameworkElement
+    {
+    }
+
+    public class TextBox : global::System.Windows.Controls.Primitives.TextBoxBase
+    {
+    }
+
+    public class UserControl : global::System.Windows.Controls.ContentControl
+    {
+    }
+}
+
+namespace System.Windows.Controls.Primitives
+{
+    public class ButtonBase : global::System.Windows.Controls.ContentControl
+    {
+    }
+
+    public class MenuBase : global::System.Windows.Controls.ItemsControl
+    {
+    }
+
+    public class MultiSelector : global::System.Windows.Controls.Primitives.Selector
+    {
+    }
+
+    public class RangeBase : global::System.Windows.Controls.Control
+    {
+    }
+
+    public class Selector : global::System.Windows.Controls.ItemsControl
+    {
+    }
+
+    public class TextBoxBase : global::System.Windows.Controls.Control
+    {
+    }
+
+    public class ToggleButton : global::System.Windows.Controls.Primitives.ButtonBase
+    {
+    }
+}
+
+namespace System.Windows.Interop
+{
+    public class HwndHost : global::System.Windows.FrameworkElement
+    {
+    }
+}
