@@ -2926,8 +2926,8 @@ namespace Palladium.Entities
         public decimal DaysSalesinStock { get => _daysSalesinStock; set => Set(ref _daysSalesinStock, value); }
         private bool _isVisible;
         public bool IsVisible { get => _isVisible; set => Set(ref _isVisible, value); }
-        private string _displayNewMinimunLevel;
-        public string DisplayNewMinimunLevel { get => _displayNewMinimunLevel; set => Set(ref _displayNewMinimunLevel, value); }
+        private decimal _displayNewMinimunLevel;
+        public decimal DisplayNewMinimunLevel { get => _displayNewMinimunLevel; set => Set(ref _displayNewMinimunLevel, value); }
         private decimal _safetyFactorPer;
         public decimal SafetyFactorPer { get => _safetyFactorPer; set => Set(ref _safetyFactorPer, value); }
         private decimal _displayNewMaxQty;

@@ -80,7 +80,7 @@ namespace Palladium.BusinessService.Inventory
             {
                 foreach (var row in invForeCastingDataList.Where(r => r.SelectAll))
                 {
-                    var values = new { SQMin = Level(row.DisplayNewMinimunLevel), SQMax = row.DisplayNewMaxQty, SQPartNumber = row.PartNumber, SQLocation = row.Location ?? string.Empty };
+                    var values = new { SQMin = row.DisplayNewMinimunLevel, SQMax = row.DisplayNewMaxQty, SQPartNumber = row.PartNumber, SQLocation = row.Location ?? string.Empty };
                     if (row.IsCompanyChecked)
                         db.Execute("UPDATE tblInv SET decMinimumLevel = @SQMin, decMaxLevel = @SQMax WHERE strPartNumber = @SQPartNumber", values);
                     else
@@ -90,8 +90,6 @@ namespace Palladium.BusinessService.Inventory
             }
             return Success;
         }
-
-        private static decimal Level(string value) => decimal.TryParse(value, System.Globalization.NumberStyles.Any, System.Globalization.CultureInfo.InvariantCulture, out decimal level) ? level : 0m;
 
         /// <summary>The item's stock over the company, or at the location.</summary>
         public WarehouseDetailCustomEntity GetWarehouseData(bool IsCompanyChecked, string partNumber, string locationName)

@@ -80,7 +80,7 @@ namespace Palladium.Tests.Repository
             Assert.Equal(30m, row.Qty);
             row.SelectAll = true;
             row.Location = "MAIN";
-            row.DisplayNewMinimunLevel = "4";
+            row.DisplayNewMinimunLevel = 4m;
             row.DisplayNewMaxQty = 20m;
             await db.UpdateForecastingInformation(new[] { row });
             Assert.Equal(20m, Read<decimal>("SELECT decMaxLevel FROM tblInvExt WHERE strPartNumber = 'P1' AND strLocName = 'MAIN'"));

@@ -1396,6 +1396,7 @@ CREATE TABLE [dbo].[tblAccounts] (
     [bitLinkDelAdvice] bit NULL DEFAULT 0,
     [bitLinkWIP] bit NULL DEFAULT 0,
     [bitLinkManStandardCost] bit NULL DEFAULT 0,
+    [bitLinkWorkshopWIP] bit NULL DEFAULT 0,
     [bitLinkGoodsInTransit] bit NULL DEFAULT 0,
     [bitLinkAPVendMast] bit NULL DEFAULT 0,
     [bitLinkPrepayVendMast] bit NULL DEFAULT 0,
@@ -2292,6 +2293,7 @@ CREATE TABLE [dbo].[tblVendorContacts] (
 )
 GO
 
+-- In the order of 001's positional copy from tblAccounts at year end (frmMain_Control).
 CREATE TABLE [dbo].[tblAccountsLY] (
     [intGLNumber] nvarchar(50) NOT NULL,
     [strDesc] nvarchar(255) NULL,
@@ -2340,11 +2342,17 @@ CREATE TABLE [dbo].[tblAccountsLY] (
     [bitLinkDelAdvice] bit NULL DEFAULT 0,
     [bitLinkWIP] bit NULL DEFAULT 0,
     [bitLinkManStandardCost] bit NULL DEFAULT 0,
+    [bitLinkWorkshopWIP] bit NULL DEFAULT 0,
     [bitLinkGoodsInTransit] bit NULL DEFAULT 0,
+    [bitLinkARCustMast] bit NULL DEFAULT 0,
+    [bitLinkAPVendMast] bit NULL DEFAULT 0,
+    [bitLinkDepositCustMast] bit NULL DEFAULT 0,
+    [bitLinkPrepayVendMast] bit NULL DEFAULT 0,
     CONSTRAINT [PK_tblAccountsLY] PRIMARY KEY ([intGLNumber])
 )
 GO
 
+-- The year's id, then tblAccountsLY's columns in its order (001 copies SELECT id, * FROM tblAccountsLY).
 CREATE TABLE [dbo].[tblAccountsHist] (
     [uidYearID] uniqueidentifier NOT NULL,
     [intGLNumber] nvarchar(50) NOT NULL,
@@ -2394,6 +2402,12 @@ CREATE TABLE [dbo].[tblAccountsHist] (
     [bitLinkDelAdvice] bit NULL DEFAULT 0,
     [bitLinkWIP] bit NULL DEFAULT 0,
     [bitLinkManStandardCost] bit NULL DEFAULT 0,
+    [bitLinkWorkshopWIP] bit NULL DEFAULT 0,
+    [bitLinkGoodsInTransit] bit NULL DEFAULT 0,
+    [bitLinkARCustMast] bit NULL DEFAULT 0,
+    [bitLinkAPVendMast] bit NULL DEFAULT 0,
+    [bitLinkDepositCustMast] bit NULL DEFAULT 0,
+    [bitLinkPrepayVendMast] bit NULL DEFAULT 0,
     CONSTRAINT [PK_tblAccountsHist] PRIMARY KEY ([uidYearID], [intGLNumber])
 )
 GO
@@ -3184,8 +3198,11 @@ CREATE TABLE [dbo].[tblCentersT] (
 )
 GO
 
+-- A centre template's lines, read by position (001 frmCentersAllocMenu: column 1 the centre, column 2 the percent).
 CREATE TABLE [dbo].[tblCentersTDT] (
-    [strTemplate] nvarchar(100) NULL
+    [strTemplate] nvarchar(100) NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [decPercent] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -23037,24 +23054,4 @@ CREATE TABLE [dbo].[tblWmsImport] (
     [strFileName] nvarchar(255) NOT NULL PRIMARY KEY,
     [imgFile] varbinary(max) NULL
 )
-GO
-
--- The Workshop work-in-progress link of the linked accounts (001 names bitLinkWorkshopWIP with the
--- other link flags), this year and last.
-IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblAccounts' AND COLUMN_NAME = 'bitLinkWorkshopWIP')
-    ALTER TABLE [dbo].[tblAccounts] ADD [bitLinkWorkshopWIP] bit NULL DEFAULT 0
-GO
-
-IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblAccountsLY' AND COLUMN_NAME = 'bitLinkWorkshopWIP')
-    ALTER TABLE [dbo].[tblAccountsLY] ADD [bitLinkWorkshopWIP] bit NULL DEFAULT 0
-GO
-
--- A centre template's lines: the centre and its percentage, read by position after strTemplate
--- (001 frmCentersAllocMenu: column 1 the centre, column 2 the percent).
-IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblCentersTDT' AND COLUMN_NAME = 'uidCenterID')
-    ALTER TABLE [dbo].[tblCentersTDT] ADD [uidCenterID] uniqueidentifier NULL
-GO
-
-IF NOT EXISTS (SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'tblCentersTDT' AND COLUMN_NAME = 'decPercent')
-    ALTER TABLE [dbo].[tblCentersTDT] ADD [decPercent] decimal(19,4) NULL DEFAULT 0
 GO

@@ -288,7 +288,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                 // stay set when the error dialog appears.
                 if (UserNames.Count == 0)
                 {
-                    throw new Common.Helpers.InvalidUserOperationException("No valid users were found to assign drawer to. You must have user security setup and the same user cannot be assigned to more than 1 drawer at a time.");
+                    throw new Palladium.Common.Helpers.InvalidUserOperationException("No valid users were found to assign drawer to. You must have user security setup and the same user cannot be assigned to more than 1 drawer at a time.");
                 }
 
                 var tempCurrencyName = new CurrencyFormat();

@@ -22,6 +22,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
     using GalaSoft.MvvmLight.Command;
 
     using ControlPanel;
+    using Palladium.ViewModels.ControlPanel;
 
     using NorreLio.Palladium.Common.Settings;
 
@@ -719,7 +720,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
         /// </summary>
         public void FindAccountRecieptClick()
         {
-            accountPickerViewModel = new AccountPickerViewModel(Common.Enums.AcctToFind.POSPAccount, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
+            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.POSPAccount, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
             if (EventAccountPicker != null)
             {
                 var res = EventAccountPicker(accountPickerViewModel);
@@ -736,7 +737,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
 
         public void FindPettyCashClick()
         {
-            accountPickerViewModel = new AccountPickerViewModel(Common.Enums.AcctToFind.CashAccount, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
+            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.CashAccount, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
             if (EventAccountPicker != null)
             {
                 var res = EventAccountPicker(accountPickerViewModel);
@@ -751,7 +752,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
 
         public void FindOverShortClick()
         {
-            accountPickerViewModel = new AccountPickerViewModel(Common.Enums.AcctToFind.OverShort, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
+            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.OverShort, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
             if (EventAccountPicker != null)
             {
                 var res = EventAccountPicker(accountPickerViewModel);

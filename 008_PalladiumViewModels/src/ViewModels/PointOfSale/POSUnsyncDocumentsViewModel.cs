@@ -122,7 +122,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
 
                 // An offline terminal fails here, before any server configuration is read.
                 if (!CommonFunctions.CheckNet())
-                    throw new Common.Helpers.InvalidUserOperationException("Internet connection must be available for tender process.");
+                    throw new Palladium.Common.Helpers.InvalidUserOperationException("Internet connection must be available for tender process.");
 
                 #endregion
                 TerminalServerConfiguration _terminalServerConfiguration = GetTerminalServerConfiguration();
@@ -165,7 +165,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                     {
                         if (SelectedItem.SyncErrorCode == 4)
                         {
-                            throw new Common.Helpers.InvalidUserOperationException("Unknown error occurred, please contact your Administrator.");
+                            throw new Palladium.Common.Helpers.InvalidUserOperationException("Unknown error occurred, please contact your Administrator.");
                         }
                     }
                     // Sync runs even if the user answered No, so the same error may come back.
