@@ -68,11 +68,6 @@ namespace Palladium.Entities
         WorkingOrder = 3,
     }
 
-    public enum GridInvUpdateCost
-    {
-        FocusedRowHandle = 0,
-    }
-
     public enum DefaultOptions
     {
         ARRequestVAT = 0,
