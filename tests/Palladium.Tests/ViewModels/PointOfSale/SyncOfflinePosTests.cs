@@ -49,6 +49,8 @@ namespace Palladium.Tests.ViewModels.PointOfSale
                 new SqlParameter("@u", "sa".EncryptString(key)),
                 new SqlParameter("@p", SqlServerFixture.Password.EncryptString(key)));
             string setupFile = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Palladium\\TerminalSetup.xml";
+            // The program's backslash path is a folder under MONO_IOMAP=all (as CI runs) and one file name without it.
+            Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Palladium"));
             bool madeSetupFile = !File.Exists(setupFile);
             if (madeSetupFile)
                 File.WriteAllText(setupFile, "<TerminalSetup><TerminalId>1</TerminalId></TerminalSetup>");
