@@ -42,5 +42,10 @@ namespace Palladium.Common.Helpers
         {
             public MailOutlookException(string message, System.Exception innerException) : base(message, innerException) { }
         }
+
+        public class ImportArgumentException : NorreLio.Palladium.Common.Settings.ImportArgumentException
+        {
+            public ImportArgumentException(string message) : base(message) { }
+        }
     }
 }
