@@ -139,7 +139,7 @@ namespace Palladium.BusinessService
             return Query<InvExtBinEntity>(ItemBins + " WHERE tblInvExtBin.strLocName = @SQLocName AND tblInvExtBin.strPartNumber = @SQPartNumber AND tblInvExtBin.bitAllowed = 1 AND tblInvLocBin.strBinCode LIKE @SQSearch AND (@SQZero = 1 OR tblInvExtBin.decOnHand <> 0) " +
                 "AND (@SQUserName = '' OR NOT EXISTS (SELECT 1 FROM tblInvLocBinSec S WHERE S.strLocName = tblInvLocBin.strLocName AND S.strBinCode = tblInvLocBin.strBinCode) OR EXISTS (SELECT 1 FROM tblInvLocBinSec S WHERE S.strLocName = tblInvLocBin.strLocName AND S.strBinCode = tblInvLocBin.strBinCode AND S.strUserName = @SQUserName)) ORDER BY tblInvLocBin.strBinCode",
                 new { SQLocName = locationName, SQPartNumber = partNumber, SQSearch = "%" + searchText + "%", SQZero = zeroOnHand, SQUserName = username ?? string.Empty })
-                .Where(b => ids.Count == 0 || ids.Contains(b.BinId)).ToList();
+                .Where(b => ids.Count == 0 || ids.Contains(b.BinId.ToString())).ToList();
         }
 
         /// <summary>The bins of a location (isItem false) or the item rows in them (isItem true) for the bin list report.</summary>

@@ -69,7 +69,7 @@ namespace Palladium.CustomControls
 
         public string MethodName { get; set; }
         public string MethodAccount { get; set; }
-        public string MethodDisplayOrder { get; set; }
+        public int MethodDisplayOrder { get; set; }
         public string Currency { get; set; }
         public bool IsForeign { get; set; }
         public bool IsCash { get; set; }

@@ -89,28 +89,28 @@ namespace Palladium.Entities
         public decimal LYOpenBalance { get => _lYOpenBalance; set => Set(ref _lYOpenBalance, value); }
         private bool _linkREarnings;
         public bool LinkREarnings { get => _linkREarnings; set => Set(ref _linkREarnings, value); }
-        private string _linkPurDisc;
-        public string LinkPurDisc { get => _linkPurDisc; set => Set(ref _linkPurDisc, value); }
-        private string _linkSalesDisc;
-        public string LinkSalesDisc { get => _linkSalesDisc; set => Set(ref _linkSalesDisc, value); }
-        private string _linkAssCosts;
-        public string LinkAssCosts { get => _linkAssCosts; set => Set(ref _linkAssCosts, value); }
-        private string _linkAdjWriteOff;
-        public string LinkAdjWriteOff { get => _linkAdjWriteOff; set => Set(ref _linkAdjWriteOff, value); }
+        private bool _linkPurDisc;
+        public bool LinkPurDisc { get => _linkPurDisc; set => Set(ref _linkPurDisc, value); }
+        private bool _linkSalesDisc;
+        public bool LinkSalesDisc { get => _linkSalesDisc; set => Set(ref _linkSalesDisc, value); }
+        private bool _linkAssCosts;
+        public bool LinkAssCosts { get => _linkAssCosts; set => Set(ref _linkAssCosts, value); }
+        private bool _linkAdjWriteOff;
+        public bool LinkAdjWriteOff { get => _linkAdjWriteOff; set => Set(ref _linkAdjWriteOff, value); }
         private bool _defBank;
         public bool DefBank { get => _defBank; set => Set(ref _defBank, value); }
         private bool _linkExc;
         public bool LinkExc { get => _linkExc; set => Set(ref _linkExc, value); }
-        private string _linkGRV;
-        public string LinkGRV { get => _linkGRV; set => Set(ref _linkGRV, value); }
-        private string _linkAddCost;
-        public string LinkAddCost { get => _linkAddCost; set => Set(ref _linkAddCost, value); }
-        private string _linkDelAdvice;
-        public string LinkDelAdvice { get => _linkDelAdvice; set => Set(ref _linkDelAdvice, value); }
-        private string _linkWIP;
-        public string LinkWIP { get => _linkWIP; set => Set(ref _linkWIP, value); }
-        private string _linkManStandardCost;
-        public string LinkManStandardCost { get => _linkManStandardCost; set => Set(ref _linkManStandardCost, value); }
+        private bool _linkGRV;
+        public bool LinkGRV { get => _linkGRV; set => Set(ref _linkGRV, value); }
+        private bool _linkAddCost;
+        public bool LinkAddCost { get => _linkAddCost; set => Set(ref _linkAddCost, value); }
+        private bool _linkDelAdvice;
+        public bool LinkDelAdvice { get => _linkDelAdvice; set => Set(ref _linkDelAdvice, value); }
+        private bool _linkWIP;
+        public bool LinkWIP { get => _linkWIP; set => Set(ref _linkWIP, value); }
+        private bool _linkManStandardCost;
+        public bool LinkManStandardCost { get => _linkManStandardCost; set => Set(ref _linkManStandardCost, value); }
         private bool _isLinkWorkshopWIP;
         public bool IsLinkWorkshopWIP { get => _isLinkWorkshopWIP; set => Set(ref _isLinkWorkshopWIP, value); }
         private bool _isGoodsInTransit;
@@ -697,8 +697,8 @@ namespace Palladium.Entities
     {
         private string _code;
         public string Code { get => _code; set => Set(ref _code, value); }
-        private bool _inactive;
-        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
+        private bool? _inactive;
+        public bool? Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private bool? _nBVDisplay1;
         public bool? NBVDisplay1 { get => _nBVDisplay1; set => Set(ref _nBVDisplay1, value); }
         private bool? _nBVDisplay2;
@@ -731,16 +731,16 @@ namespace Palladium.Entities
         public string RepairAccNo { get => _repairAccNo; set => Set(ref _repairAccNo, value); }
         private string _profitLossOnSaleAccNo;
         public string ProfitLossOnSaleAccNo { get => _profitLossOnSaleAccNo; set => Set(ref _profitLossOnSaleAccNo, value); }
-        private bool _updateGLCode1;
-        public bool UpdateGLCode1 { get => _updateGLCode1; set => Set(ref _updateGLCode1, value); }
-        private bool _updateGLCode2;
-        public bool UpdateGLCode2 { get => _updateGLCode2; set => Set(ref _updateGLCode2, value); }
-        private bool _updateGLCode3;
-        public bool UpdateGLCode3 { get => _updateGLCode3; set => Set(ref _updateGLCode3, value); }
-        private bool _updateGLCode4;
-        public bool UpdateGLCode4 { get => _updateGLCode4; set => Set(ref _updateGLCode4, value); }
-        private bool _updateGLCode5;
-        public bool UpdateGLCode5 { get => _updateGLCode5; set => Set(ref _updateGLCode5, value); }
+        private bool? _updateGLCode1;
+        public bool? UpdateGLCode1 { get => _updateGLCode1; set => Set(ref _updateGLCode1, value); }
+        private bool? _updateGLCode2;
+        public bool? UpdateGLCode2 { get => _updateGLCode2; set => Set(ref _updateGLCode2, value); }
+        private bool? _updateGLCode3;
+        public bool? UpdateGLCode3 { get => _updateGLCode3; set => Set(ref _updateGLCode3, value); }
+        private bool? _updateGLCode4;
+        public bool? UpdateGLCode4 { get => _updateGLCode4; set => Set(ref _updateGLCode4, value); }
+        private bool? _updateGLCode5;
+        public bool? UpdateGLCode5 { get => _updateGLCode5; set => Set(ref _updateGLCode5, value); }
     }
 
     public partial class AssetUpdateSetCustomEntity : BaseEntity
@@ -849,8 +849,8 @@ namespace Palladium.Entities
 
     public partial class AutoCompleteEntity : BaseEntity
     {
-        private string _field;
-        public string Field { get => _field; set => Set(ref _field, value); }
+        private int _field;
+        public int Field { get => _field; set => Set(ref _field, value); }
         private string _value;
         public string Value { get => _value; set => Set(ref _value, value); }
         private int _module;
@@ -957,12 +957,12 @@ namespace Palladium.Entities
         public bool IsAvailable { get => _isAvailable; set => Set(ref _isAvailable, value); }
         private bool _isMain;
         public bool IsMain { get => _isMain; set => Set(ref _isMain, value); }
-        private string _userCubeList;
-        public string UserCubeList { get => _userCubeList; set => Set(ref _userCubeList, value); }
+        private List<UserCube> _userCubeList;
+        public List<UserCube> UserCubeList { get => _userCubeList; set => Set(ref _userCubeList, value); }
         private string _oldViewName;
         public string OldViewName { get => _oldViewName; set => Set(ref _oldViewName, value); }
-        private string _srNo;
-        public string SrNo { get => _srNo; set => Set(ref _srNo, value); }
+        private int _srNo;
+        public int SrNo { get => _srNo; set => Set(ref _srNo, value); }
     }
 
     public partial class BuyoutCostEntity : BaseEntity
@@ -1299,8 +1299,8 @@ namespace Palladium.Entities
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _centerDesc;
         public string CenterDesc { get => _centerDesc; set => Set(ref _centerDesc, value); }
-        private Guid _centerID;
-        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
+        private Guid? _centerID;
+        public Guid? CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _acctNumber;
         public string AcctNumber { get => _acctNumber; set => Set(ref _acctNumber, value); }
         private bool _isEnabled;
@@ -1313,10 +1313,10 @@ namespace Palladium.Entities
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _acctNumber;
         public string AcctNumber { get => _acctNumber; set => Set(ref _acctNumber, value); }
-        private string _accountType;
-        public string AccountType { get => _accountType; set => Set(ref _accountType, value); }
-        private string _journalLineNo;
-        public string JournalLineNo { get => _journalLineNo; set => Set(ref _journalLineNo, value); }
+        private int _accountType;
+        public int AccountType { get => _accountType; set => Set(ref _accountType, value); }
+        private int _journalLineNo;
+        public int JournalLineNo { get => _journalLineNo; set => Set(ref _journalLineNo, value); }
         private string _acctDescription;
         public string AcctDescription { get => _acctDescription; set => Set(ref _acctDescription, value); }
         private decimal _revenue;
@@ -1691,8 +1691,8 @@ namespace Palladium.Entities
         public bool WHAutoAssignPT { get => _wHAutoAssignPT; set => Set(ref _wHAutoAssignPT, value); }
         private bool _aPToMDaP;
         public bool APToMDaP { get => _aPToMDaP; set => Set(ref _aPToMDaP, value); }
-        private string _wHShipmentsFromSO;
-        public string WHShipmentsFromSO { get => _wHShipmentsFromSO; set => Set(ref _wHShipmentsFromSO, value); }
+        private int _wHShipmentsFromSO;
+        public int WHShipmentsFromSO { get => _wHShipmentsFromSO; set => Set(ref _wHShipmentsFromSO, value); }
         private bool _requireApprovalCustomerCreation;
         public bool RequireApprovalCustomerCreation { get => _requireApprovalCustomerCreation; set => Set(ref _requireApprovalCustomerCreation, value); }
         private bool _invLotsOverUnder;
@@ -2081,8 +2081,8 @@ namespace Palladium.Entities
         public string DeliveryDriverCode { get => _deliveryDriverCode; set => Set(ref _deliveryDriverCode, value); }
         private string _deliveryRouteCode;
         public string DeliveryRouteCode { get => _deliveryRouteCode; set => Set(ref _deliveryRouteCode, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _trackingNo;
         public string TrackingNo { get => _trackingNo; set => Set(ref _trackingNo, value); }
         private string _wayBillNo;
@@ -2103,12 +2103,12 @@ namespace Palladium.Entities
         public string DeliveryVehicleDesc { get => _deliveryVehicleDesc; set => Set(ref _deliveryVehicleDesc, value); }
         private string _deliveryDriverDesc;
         public string DeliveryDriverDesc { get => _deliveryDriverDesc; set => Set(ref _deliveryDriverDesc, value); }
-        private int _width;
-        public int Width { get => _width; set => Set(ref _width, value); }
-        private int _height;
-        public int Height { get => _height; set => Set(ref _height, value); }
-        private string _depth;
-        public string Depth { get => _depth; set => Set(ref _depth, value); }
+        private decimal _width;
+        public decimal Width { get => _width; set => Set(ref _width, value); }
+        private decimal _height;
+        public decimal Height { get => _height; set => Set(ref _height, value); }
+        private decimal _depth;
+        public decimal Depth { get => _depth; set => Set(ref _depth, value); }
         private decimal _totalValue;
         public decimal TotalValue { get => _totalValue; set => Set(ref _totalValue, value); }
     }

@@ -870,8 +870,8 @@ namespace Palladium.Entities
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private decimal _formattedAmount;
-        public decimal FormattedAmount { get => _formattedAmount; set => Set(ref _formattedAmount, value); }
+        private string _formattedAmount;
+        public string FormattedAmount { get => _formattedAmount; set => Set(ref _formattedAmount, value); }
         private string _currency;
         public string Currency { get => _currency; set => Set(ref _currency, value); }
         private decimal _totalF;
@@ -1152,8 +1152,8 @@ namespace Palladium.Entities
         public byte[] File { get => _file; set => Set(ref _file, value); }
         private int _fileSize;
         public int FileSize { get => _fileSize; set => Set(ref _fileSize, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
         private bool _enc;
@@ -1174,34 +1174,34 @@ namespace Palladium.Entities
 
     public partial class FinishHistoryDisplayEntity : BaseEntity
     {
-        private string _totalCredits;
-        public string TotalCredits { get => _totalCredits; set => Set(ref _totalCredits, value); }
-        private string _totalDebits;
-        public string TotalDebits { get => _totalDebits; set => Set(ref _totalDebits, value); }
-        private string _aRBal;
-        public string ARBal { get => _aRBal; set => Set(ref _aRBal, value); }
-        private string _openRecInv;
-        public string OpenRecInv { get => _openRecInv; set => Set(ref _openRecInv, value); }
-        private string _aPBal;
-        public string APBal { get => _aPBal; set => Set(ref _aPBal, value); }
-        private string _openPayInv;
-        public string OpenPayInv { get => _openPayInv; set => Set(ref _openPayInv, value); }
-        private long? _invBal;
-        public long? InvBal { get => _invBal; set => Set(ref _invBal, value); }
-        private string _actInventoryBal;
-        public string ActInventoryBal { get => _actInventoryBal; set => Set(ref _actInventoryBal, value); }
+        private decimal _totalCredits;
+        public decimal TotalCredits { get => _totalCredits; set => Set(ref _totalCredits, value); }
+        private decimal _totalDebits;
+        public decimal TotalDebits { get => _totalDebits; set => Set(ref _totalDebits, value); }
+        private decimal _aRBal;
+        public decimal ARBal { get => _aRBal; set => Set(ref _aRBal, value); }
+        private decimal _openRecInv;
+        public decimal OpenRecInv { get => _openRecInv; set => Set(ref _openRecInv, value); }
+        private decimal _aPBal;
+        public decimal APBal { get => _aPBal; set => Set(ref _aPBal, value); }
+        private decimal _openPayInv;
+        public decimal OpenPayInv { get => _openPayInv; set => Set(ref _openPayInv, value); }
+        private decimal _invBal;
+        public decimal InvBal { get => _invBal; set => Set(ref _invBal, value); }
+        private decimal _actInventoryBal;
+        public decimal ActInventoryBal { get => _actInventoryBal; set => Set(ref _actInventoryBal, value); }
         private string _separateDepositAccount;
         public string SeparateDepositAccount { get => _separateDepositAccount; set => Set(ref _separateDepositAccount, value); }
         private decimal _depositBalance;
         public decimal DepositBalance { get => _depositBalance; set => Set(ref _depositBalance, value); }
-        private string _salesDeposits;
-        public string SalesDeposits { get => _salesDeposits; set => Set(ref _salesDeposits, value); }
+        private decimal _salesDeposits;
+        public decimal SalesDeposits { get => _salesDeposits; set => Set(ref _salesDeposits, value); }
         private string _separatePrePayAccount;
         public string SeparatePrePayAccount { get => _separatePrePayAccount; set => Set(ref _separatePrePayAccount, value); }
         private decimal _prePayBalance;
         public decimal PrePayBalance { get => _prePayBalance; set => Set(ref _prePayBalance, value); }
-        private string _purchasePrepayments;
-        public string PurchasePrepayments { get => _purchasePrepayments; set => Set(ref _purchasePrepayments, value); }
+        private decimal _purchasePrepayments;
+        public decimal PurchasePrepayments { get => _purchasePrepayments; set => Set(ref _purchasePrepayments, value); }
     }
 
     public partial class FormDocsEntity : BaseEntity
@@ -1576,18 +1576,18 @@ namespace Palladium.Entities
     {
         private string _docNumber;
         public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
-        private string _status;
-        public string Status { get => _status; set => Set(ref _status, value); }
+        private int _status;
+        public int Status { get => _status; set => Set(ref _status, value); }
         private string _locName;
         public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _binId;
         public string BinId { get => _binId; set => Set(ref _binId, value); }
-        private string _statusExt;
-        public string StatusExt { get => _statusExt; set => Set(ref _statusExt, value); }
+        private int _statusExt;
+        public int StatusExt { get => _statusExt; set => Set(ref _statusExt, value); }
         private int _type;
         public int Type { get => _type; set => Set(ref _type, value); }
-        private string _serialNumberCount;
-        public string SerialNumberCount { get => _serialNumberCount; set => Set(ref _serialNumberCount, value); }
+        private int _serialNumberCount;
+        public int SerialNumberCount { get => _serialNumberCount; set => Set(ref _serialNumberCount, value); }
         private string _docNumberExt;
         public string DocNumberExt { get => _docNumberExt; set => Set(ref _docNumberExt, value); }
     }

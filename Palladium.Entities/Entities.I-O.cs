@@ -593,8 +593,8 @@ namespace Palladium.Entities
         public decimal IssueQty { get => _issueQty; set => Set(ref _issueQty, value); }
         private decimal _avail;
         public decimal Avail { get => _avail; set => Set(ref _avail, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private long _binId;
+        public long BinId { get => _binId; set => Set(ref _binId, value); }
         private bool _isDefault;
         public bool IsDefault { get => _isDefault; set => Set(ref _isDefault, value); }
         private bool _isAllowed;
@@ -645,16 +645,16 @@ namespace Palladium.Entities
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private decimal _transferOrder;
         public decimal TransferOrder { get => _transferOrder; set => Set(ref _transferOrder, value); }
-        private string _value;
-        public string Value { get => _value; set => Set(ref _value, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
         private decimal _alloc;
         public decimal Alloc { get => _alloc; set => Set(ref _alloc, value); }
-        private string _goodsInTransit;
-        public string GoodsInTransit { get => _goodsInTransit; set => Set(ref _goodsInTransit, value); }
+        private decimal _goodsInTransit;
+        public decimal GoodsInTransit { get => _goodsInTransit; set => Set(ref _goodsInTransit, value); }
         private decimal _openValue;
         public decimal OpenValue { get => _openValue; set => Set(ref _openValue, value); }
-        private string _onOrder;
-        public string OnOrder { get => _onOrder; set => Set(ref _onOrder, value); }
+        private decimal _onOrder;
+        public decimal OnOrder { get => _onOrder; set => Set(ref _onOrder, value); }
         private decimal _avail;
         public decimal Avail { get => _avail; set => Set(ref _avail, value); }
         private decimal _openQty;
@@ -795,12 +795,11 @@ namespace Palladium.Entities
         public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
     }
 
-    public partial class InvLocBinEnum : BaseEntity
+    /// <summary>The bin grid's editable flag columns; each name is the InvExtBinEntity field the column shows.</summary>
+    public enum InvLocBinEnum
     {
-        private bool _isAllowed;
-        public bool IsAllowed { get => _isAllowed; set => Set(ref _isAllowed, value); }
-        private bool _isDefault;
-        public bool IsDefault { get => _isDefault; set => Set(ref _isDefault, value); }
+        IsAllowed,
+        IsDefault
     }
 
     public partial class InvLocEntity : BaseEntity
@@ -1349,6 +1348,16 @@ namespace Palladium.Entities
 
     public partial class InvUpsellItemsEntity : BaseEntity
     {
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _partItemNumber;
+        public string PartItemNumber { get => _partItemNumber; set => Set(ref _partItemNumber, value); }
+        private string _description;
+        public string Description { get => _description; set => Set(ref _description, value); }
+        private decimal _qtyToUse;
+        public decimal QtyToUse { get => _qtyToUse; set => Set(ref _qtyToUse, value); }
+        private bool _isUseProportionateQty;
+        public bool IsUseProportionateQty { get => _isUseProportionateQty; set => Set(ref _isUseProportionateQty, value); }
     }
 
     public partial class InvVendorEntity : BaseEntity
@@ -1523,14 +1532,14 @@ namespace Palladium.Entities
         public decimal MinCharge { get => _minCharge; set => Set(ref _minCharge, value); }
         private bool _isUseBOM;
         public bool IsUseBOM { get => _isUseBOM; set => Set(ref _isUseBOM, value); }
-        private int _custVendID;
-        public int CustVendID { get => _custVendID; set => Set(ref _custVendID, value); }
+        private string _custVendID;
+        public string CustVendID { get => _custVendID; set => Set(ref _custVendID, value); }
         private string _subCategory;
         public string SubCategory { get => _subCategory; set => Set(ref _subCategory, value); }
         private string _subCategoryGroup;
         public string SubCategoryGroup { get => _subCategoryGroup; set => Set(ref _subCategoryGroup, value); }
-        private string _totalRows;
-        public string TotalRows { get => _totalRows; set => Set(ref _totalRows, value); }
+        private int _totalRows;
+        public int TotalRows { get => _totalRows; set => Set(ref _totalRows, value); }
         private bool _isAllowPriceChg;
         public bool IsAllowPriceChg { get => _isAllowPriceChg; set => Set(ref _isAllowPriceChg, value); }
     }
@@ -1829,8 +1838,8 @@ namespace Palladium.Entities
 
     public partial class InvoiceDocEntity : BaseEntity
     {
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _invDocID;
         public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _currency;
@@ -1859,8 +1868,8 @@ namespace Palladium.Entities
         public string DeliveryAdvice { get => _deliveryAdvice; set => Set(ref _deliveryAdvice, value); }
         private string _notes;
         public string Notes { get => _notes; set => Set(ref _notes, value); }
-        private string _paidBy;
-        public string PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
+        private int _paidBy;
+        public int PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
         private DateTime? _field13;
         public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
         private DateTime? _field14;
@@ -2091,8 +2100,8 @@ namespace Palladium.Entities
     {
         private string _currency;
         public string Currency { get => _currency; set => Set(ref _currency, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _totFormatted;
         public string TotFormatted { get => _totFormatted; set => Set(ref _totFormatted, value); }
         private decimal _totalF;
@@ -2103,8 +2112,8 @@ namespace Palladium.Entities
         public string InvPDocID { get => _invPDocID; set => Set(ref _invPDocID, value); }
         private bool _isForeign;
         public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
-        private string _paidBy;
-        public string PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
+        private int _paidBy;
+        public int PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _subTotal;
@@ -3050,8 +3059,8 @@ namespace Palladium.Entities
 
     public partial class OpeningBalanceEntity : BaseEntity
     {
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _name;
         public string Name { get => _name; set => Set(ref _name, value); }
         private bool _isForeign;
@@ -3098,8 +3107,8 @@ namespace Palladium.Entities
     {
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private int _adjVal;
-        public int AdjVal { get => _adjVal; set => Set(ref _adjVal, value); }
+        private decimal _adjVal;
+        public decimal AdjVal { get => _adjVal; set => Set(ref _adjVal, value); }
         private decimal _adjQty;
         public decimal AdjQty { get => _adjQty; set => Set(ref _adjQty, value); }
         private string _location;

@@ -47,16 +47,16 @@ namespace Palladium.Entities
     {
         private string _documentID;
         public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _number;
         public string Number { get => _number; set => Set(ref _number, value); }
         private string _name;
         public string Name { get => _name; set => Set(ref _name, value); }
-        private decimal _documentTotal;
-        public decimal DocumentTotal { get => _documentTotal; set => Set(ref _documentTotal, value); }
+        private string _documentTotal;
+        public string DocumentTotal { get => _documentTotal; set => Set(ref _documentTotal, value); }
         private DateTime _date;
         public DateTime Date { get => _date; set => Set(ref _date, value); }
     }
@@ -325,8 +325,8 @@ namespace Palladium.Entities
 
     public partial class PickTicketsEntity : BaseEntity
     {
-        private string _picked;
-        public string Picked { get => _picked; set => Set(ref _picked, value); }
+        private DateTime? _picked;
+        public DateTime? Picked { get => _picked; set => Set(ref _picked, value); }
         private bool _isPicked;
         public bool IsPicked { get => _isPicked; set => Set(ref _isPicked, value); }
         private string _pkTkDocID;
@@ -361,12 +361,12 @@ namespace Palladium.Entities
         public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
         private string _customerName;
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
-        private int _pickTicketID;
-        public int PickTicketID { get => _pickTicketID; set => Set(ref _pickTicketID, value); }
-        private int _orderDocID;
-        public int OrderDocID { get => _orderDocID; set => Set(ref _orderDocID, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private string _pickTicketID;
+        public string PickTicketID { get => _pickTicketID; set => Set(ref _pickTicketID, value); }
+        private string _orderDocID;
+        public string OrderDocID { get => _orderDocID; set => Set(ref _orderDocID, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
         public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _userName;
@@ -813,8 +813,8 @@ namespace Palladium.Entities
         public string ProjNumber { get => _projNumber; set => Set(ref _projNumber, value); }
         private string _stage;
         public string Stage { get => _stage; set => Set(ref _stage, value); }
-        private string _department;
-        public string Department { get => _department; set => Set(ref _department, value); }
+        private int? _department;
+        public int? Department { get => _department; set => Set(ref _department, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
     }
@@ -833,8 +833,8 @@ namespace Palladium.Entities
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _customerDescription;
         public string CustomerDescription { get => _customerDescription; set => Set(ref _customerDescription, value); }
-        private string _status;
-        public string Status { get => _status; set => Set(ref _status, value); }
+        private byte _status;
+        public byte Status { get => _status; set => Set(ref _status, value); }
     }
 
     public partial class ProvinceEntity : BaseEntity

@@ -59,8 +59,8 @@ namespace Palladium.Entities
         public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _cellPhone;
         public string CellPhone { get => _cellPhone; set => Set(ref _cellPhone, value); }
-        private int _current;
-        public int Current { get => _current; set => Set(ref _current, value); }
+        private decimal _current;
+        public decimal Current { get => _current; set => Set(ref _current, value); }
         private string _period2;
         public string Period2 { get => _period2; set => Set(ref _period2, value); }
         private string _period3;
@@ -1670,8 +1670,8 @@ namespace Palladium.Entities
         public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _serialLotNumber;
         public string SerialLotNumber { get => _serialLotNumber; set => Set(ref _serialLotNumber, value); }
-        private string _binID;
-        public string BinID { get => _binID; set => Set(ref _binID, value); }
+        private long _binID;
+        public long BinID { get => _binID; set => Set(ref _binID, value); }
         private bool _isSelected;
         public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
         private string _dimensions;
@@ -1686,8 +1686,8 @@ namespace Palladium.Entities
 
     public partial class SerialNumbersSetEntity : BaseEntity
     {
-        private string _inventoryType;
-        public string InventoryType { get => _inventoryType; set => Set(ref _inventoryType, value); }
+        private int _inventoryType;
+        public int InventoryType { get => _inventoryType; set => Set(ref _inventoryType, value); }
         private bool _isExpiryDate;
         public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
         private string _partNumber;
@@ -1698,8 +1698,8 @@ namespace Palladium.Entities
         public string SearchText { get => _searchText; set => Set(ref _searchText, value); }
         private bool _isManReversal;
         public bool IsManReversal { get => _isManReversal; set => Set(ref _isManReversal, value); }
-        private byte _transactionType;
-        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
+        private int _transactionType;
+        public int TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private bool _isPickTicket;
         public bool IsPickTicket { get => _isPickTicket; set => Set(ref _isPickTicket, value); }
         private bool _isSalesOrder;
@@ -1938,8 +1938,8 @@ namespace Palladium.Entities
         public string ShipDocID { get => _shipDocID; set => Set(ref _shipDocID, value); }
         private string _reference;
         public string Reference { get => _reference; set => Set(ref _reference, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
         public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _customerName;
@@ -1970,8 +1970,8 @@ namespace Palladium.Entities
         public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _notes;
         public string Notes { get => _notes; set => Set(ref _notes, value); }
-        private DateTime? _systemDate;
-        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
+        private DateTime _systemDate;
+        public DateTime SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
     }
 
     public partial class ShipmentPartialEntity : BaseEntity
@@ -1980,8 +1980,8 @@ namespace Palladium.Entities
         public long NextDocNumber { get => _nextDocNumber; set => Set(ref _nextDocNumber, value); }
         private bool _isAdjusting;
         public bool IsAdjusting { get => _isAdjusting; set => Set(ref _isAdjusting, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
         public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _userName;
@@ -2002,18 +2002,18 @@ namespace Palladium.Entities
         public string WayBillNo { get => _wayBillNo; set => Set(ref _wayBillNo, value); }
         private decimal _totalValue;
         public decimal TotalValue { get => _totalValue; set => Set(ref _totalValue, value); }
-        private int _width;
-        public int Width { get => _width; set => Set(ref _width, value); }
-        private int _height;
-        public int Height { get => _height; set => Set(ref _height, value); }
-        private string _depth;
-        public string Depth { get => _depth; set => Set(ref _depth, value); }
+        private decimal _width;
+        public decimal Width { get => _width; set => Set(ref _width, value); }
+        private decimal _height;
+        public decimal Height { get => _height; set => Set(ref _height, value); }
+        private decimal _depth;
+        public decimal Depth { get => _depth; set => Set(ref _depth, value); }
         private decimal _cubeVolume;
         public decimal CubeVolume { get => _cubeVolume; set => Set(ref _cubeVolume, value); }
         private decimal _weight;
         public decimal Weight { get => _weight; set => Set(ref _weight, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private bool _isCustomerMultiple;
         public bool IsCustomerMultiple { get => _isCustomerMultiple; set => Set(ref _isCustomerMultiple, value); }
         private string _deliveryRouteCode;
@@ -2032,10 +2032,10 @@ namespace Palladium.Entities
         public decimal Factor { get => _factor; set => Set(ref _factor, value); }
         private string _unitOfMeasure;
         public string UnitOfMeasure { get => _unitOfMeasure; set => Set(ref _unitOfMeasure, value); }
-        private string _shipmentDetailList;
-        public string ShipmentDetailList { get => _shipmentDetailList; set => Set(ref _shipmentDetailList, value); }
-        private string _containerDetailList;
-        public string ContainerDetailList { get => _containerDetailList; set => Set(ref _containerDetailList, value); }
+        private List<ShipmentDTPartialEntity> _shipmentDetailList;
+        public List<ShipmentDTPartialEntity> ShipmentDetailList { get => _shipmentDetailList; set => Set(ref _shipmentDetailList, value); }
+        private List<ContainerEntity> _containerDetailList;
+        public List<ContainerEntity> ContainerDetailList { get => _containerDetailList; set => Set(ref _containerDetailList, value); }
         private string _deliveryRouteDesc;
         public string DeliveryRouteDesc { get => _deliveryRouteDesc; set => Set(ref _deliveryRouteDesc, value); }
         private string _deliveryVehicleDesc;
@@ -2048,8 +2048,8 @@ namespace Palladium.Entities
     {
         private bool _isSelected;
         public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
-        private int _invoiceID;
-        public int InvoiceID { get => _invoiceID; set => Set(ref _invoiceID, value); }
+        private string _invoiceID;
+        public string InvoiceID { get => _invoiceID; set => Set(ref _invoiceID, value); }
         private int _lineNo;
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _customerName;
@@ -2220,8 +2220,8 @@ namespace Palladium.Entities
         public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
         private int _fEFTTransaction;
         public int FEFTTransaction { get => _fEFTTransaction; set => Set(ref _fEFTTransaction, value); }
-        private string _displayOrder;
-        public string DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
+        private int _displayOrder;
+        public int DisplayOrder { get => _displayOrder; set => Set(ref _displayOrder, value); }
         private string _iPAddress;
         public string IPAddress { get => _iPAddress; set => Set(ref _iPAddress, value); }
         private bool _isCashGuardIntegration;
@@ -2590,8 +2590,8 @@ namespace Palladium.Entities
         public string LocName { get => _locName; set => Set(ref _locName, value); }
         private Guid _sessionID;
         public Guid SessionID { get => _sessionID; set => Set(ref _sessionID, value); }
-        private int _aRDept;
-        public int ARDept { get => _aRDept; set => Set(ref _aRDept, value); }
+        private int? _aRDept;
+        public int? ARDept { get => _aRDept; set => Set(ref _aRDept, value); }
         private int _aPDept;
         public int APDept { get => _aPDept; set => Set(ref _aPDept, value); }
         private bool _mustChange;
@@ -2684,26 +2684,26 @@ namespace Palladium.Entities
         public bool ARChangeDocInfo { get => _aRChangeDocInfo; set => Set(ref _aRChangeDocInfo, value); }
         private bool _aRShowStatsOnDocs;
         public bool ARShowStatsOnDocs { get => _aRShowStatsOnDocs; set => Set(ref _aRShowStatsOnDocs, value); }
-        private string _fHQCreatePurchaseOrder;
-        public string FHQCreatePurchaseOrder { get => _fHQCreatePurchaseOrder; set => Set(ref _fHQCreatePurchaseOrder, value); }
-        private string _company;
-        public string Company { get => _company; set => Set(ref _company, value); }
-        private string _wHShp;
-        public string WHShp { get => _wHShp; set => Set(ref _wHShp, value); }
-        private string _wHShpRemove;
-        public string WHShpRemove { get => _wHShpRemove; set => Set(ref _wHShpRemove, value); }
-        private string _wHCont;
-        public string WHCont { get => _wHCont; set => Set(ref _wHCont, value); }
-        private string _wHStPick;
-        public string WHStPick { get => _wHStPick; set => Set(ref _wHStPick, value); }
-        private string _wHContRemove;
-        public string WHContRemove { get => _wHContRemove; set => Set(ref _wHContRemove, value); }
+        private bool _fHQCreatePurchaseOrder;
+        public bool FHQCreatePurchaseOrder { get => _fHQCreatePurchaseOrder; set => Set(ref _fHQCreatePurchaseOrder, value); }
+        private bool _company;
+        public bool Company { get => _company; set => Set(ref _company, value); }
+        private bool _wHShp;
+        public bool WHShp { get => _wHShp; set => Set(ref _wHShp, value); }
+        private bool _wHShpRemove;
+        public bool WHShpRemove { get => _wHShpRemove; set => Set(ref _wHShpRemove, value); }
+        private bool _wHCont;
+        public bool WHCont { get => _wHCont; set => Set(ref _wHCont, value); }
+        private bool _wHStPick;
+        public bool WHStPick { get => _wHStPick; set => Set(ref _wHStPick, value); }
+        private bool _wHContRemove;
+        public bool WHContRemove { get => _wHContRemove; set => Set(ref _wHContRemove, value); }
         private bool _aRViewMarginPercentage;
         public bool ARViewMarginPercentage { get => _aRViewMarginPercentage; set => Set(ref _aRViewMarginPercentage, value); }
         private bool _aREditDeliveryMethod;
         public bool AREditDeliveryMethod { get => _aREditDeliveryMethod; set => Set(ref _aREditDeliveryMethod, value); }
-        private decimal _aRCredit;
-        public decimal ARCredit { get => _aRCredit; set => Set(ref _aRCredit, value); }
+        private bool _aRCredit;
+        public bool ARCredit { get => _aRCredit; set => Set(ref _aRCredit, value); }
         private bool _aRChangeDept;
         public bool ARChangeDept { get => _aRChangeDept; set => Set(ref _aRChangeDept, value); }
         private bool _aRAllowCreditNotesAndRequestItems;
@@ -2724,86 +2724,86 @@ namespace Palladium.Entities
         public string QuoteNumber { get => _quoteNumber; set => Set(ref _quoteNumber, value); }
         private string _pYNumber;
         public string PYNumber { get => _pYNumber; set => Set(ref _pYNumber, value); }
-        private string _payables;
-        public string Payables { get => _payables; set => Set(ref _payables, value); }
-        private string _aPSetupPQApprovers;
-        public string APSetupPQApprovers { get => _aPSetupPQApprovers; set => Set(ref _aPSetupPQApprovers, value); }
-        private string _aPSetupIRApprovers;
-        public string APSetupIRApprovers { get => _aPSetupIRApprovers; set => Set(ref _aPSetupIRApprovers, value); }
-        private long _sHNumber;
-        public long SHNumber { get => _sHNumber; set => Set(ref _sHNumber, value); }
-        private long _tKNumber;
-        public long TKNumber { get => _tKNumber; set => Set(ref _tKNumber, value); }
-        private long _mSNumber;
-        public long MSNumber { get => _mSNumber; set => Set(ref _mSNumber, value); }
-        private long _pINumber;
-        public long PINumber { get => _pINumber; set => Set(ref _pINumber, value); }
+        private bool _payables;
+        public bool Payables { get => _payables; set => Set(ref _payables, value); }
+        private bool _aPSetupPQApprovers;
+        public bool APSetupPQApprovers { get => _aPSetupPQApprovers; set => Set(ref _aPSetupPQApprovers, value); }
+        private bool _aPSetupIRApprovers;
+        public bool APSetupIRApprovers { get => _aPSetupIRApprovers; set => Set(ref _aPSetupIRApprovers, value); }
+        private string _sHNumber;
+        public string SHNumber { get => _sHNumber; set => Set(ref _sHNumber, value); }
+        private string _tKNumber;
+        public string TKNumber { get => _tKNumber; set => Set(ref _tKNumber, value); }
+        private string _mSNumber;
+        public string MSNumber { get => _mSNumber; set => Set(ref _mSNumber, value); }
+        private string _pINumber;
+        public string PINumber { get => _pINumber; set => Set(ref _pINumber, value); }
         private string _sONumber;
         public string SONumber { get => _sONumber; set => Set(ref _sONumber, value); }
-        private decimal _invCanChangeSellingPrice;
-        public decimal InvCanChangeSellingPrice { get => _invCanChangeSellingPrice; set => Set(ref _invCanChangeSellingPrice, value); }
-        private string _aRBlockDesc;
-        public string ARBlockDesc { get => _aRBlockDesc; set => Set(ref _aRBlockDesc, value); }
-        private string _aRBlockUnit;
-        public string ARBlockUnit { get => _aRBlockUnit; set => Set(ref _aRBlockUnit, value); }
-        private decimal _aRBlockDiscount;
-        public decimal ARBlockDiscount { get => _aRBlockDiscount; set => Set(ref _aRBlockDiscount, value); }
-        private decimal _aRBlockTax;
-        public decimal ARBlockTax { get => _aRBlockTax; set => Set(ref _aRBlockTax, value); }
+        private bool _invCanChangeSellingPrice;
+        public bool InvCanChangeSellingPrice { get => _invCanChangeSellingPrice; set => Set(ref _invCanChangeSellingPrice, value); }
+        private bool _aRBlockDesc;
+        public bool ARBlockDesc { get => _aRBlockDesc; set => Set(ref _aRBlockDesc, value); }
+        private bool _aRBlockUnit;
+        public bool ARBlockUnit { get => _aRBlockUnit; set => Set(ref _aRBlockUnit, value); }
+        private bool _aRBlockDiscount;
+        public bool ARBlockDiscount { get => _aRBlockDiscount; set => Set(ref _aRBlockDiscount, value); }
+        private bool _aRBlockTax;
+        public bool ARBlockTax { get => _aRBlockTax; set => Set(ref _aRBlockTax, value); }
         private string _rCNumber;
         public string RCNumber { get => _rCNumber; set => Set(ref _rCNumber, value); }
-        private long _cBNumber;
-        public long CBNumber { get => _cBNumber; set => Set(ref _cBNumber, value); }
+        private string _cBNumber;
+        public string CBNumber { get => _cBNumber; set => Set(ref _cBNumber, value); }
         private string _lBNumber;
         public string LBNumber { get => _lBNumber; set => Set(ref _lBNumber, value); }
         private bool _aRMatrixTypeEdit;
         public bool ARMatrixTypeEdit { get => _aRMatrixTypeEdit; set => Set(ref _aRMatrixTypeEdit, value); }
         private bool _aRMatrixTypeRemove;
         public bool ARMatrixTypeRemove { get => _aRMatrixTypeRemove; set => Set(ref _aRMatrixTypeRemove, value); }
-        private decimal _invShowItemCost;
-        public decimal InvShowItemCost { get => _invShowItemCost; set => Set(ref _invShowItemCost, value); }
+        private bool _invShowItemCost;
+        public bool InvShowItemCost { get => _invShowItemCost; set => Set(ref _invShowItemCost, value); }
         private bool _wHDelMethod;
         public bool WHDelMethod { get => _wHDelMethod; set => Set(ref _wHDelMethod, value); }
         private string _dANumber;
         public string DANumber { get => _dANumber; set => Set(ref _dANumber, value); }
         private string _quSysNumber;
         public string QuSysNumber { get => _quSysNumber; set => Set(ref _quSysNumber, value); }
-        private string _transTab;
-        public string TransTab { get => _transTab; set => Set(ref _transTab, value); }
-        private string _aPPurch;
-        public string APPurch { get => _aPPurch; set => Set(ref _aPPurch, value); }
-        private string _aPOrders;
-        public string APOrders { get => _aPOrders; set => Set(ref _aPOrders, value); }
-        private string _aPReq;
-        public string APReq { get => _aPReq; set => Set(ref _aPReq, value); }
-        private string _approvePurchaseQuotes;
-        public string ApprovePurchaseQuotes { get => _approvePurchaseQuotes; set => Set(ref _approvePurchaseQuotes, value); }
-        private string _approveInventoryRequistion;
-        public string ApproveInventoryRequistion { get => _approveInventoryRequistion; set => Set(ref _approveInventoryRequistion, value); }
-        private string _payPayments;
-        public string PayPayments { get => _payPayments; set => Set(ref _payPayments, value); }
-        private string _aROrders;
-        public string AROrders { get => _aROrders; set => Set(ref _aROrders, value); }
-        private string _aRLayby;
-        public string ARLayby { get => _aRLayby; set => Set(ref _aRLayby, value); }
-        private string _aRSales;
-        public string ARSales { get => _aRSales; set => Set(ref _aRSales, value); }
-        private string _aRQuotes;
-        public string ARQuotes { get => _aRQuotes; set => Set(ref _aRQuotes, value); }
-        private string _recReceipts;
-        public string RecReceipts { get => _recReceipts; set => Set(ref _recReceipts, value); }
-        private string _top20;
-        public string Top20 { get => _top20; set => Set(ref _top20, value); }
-        private string _receivables;
-        public string Receivables { get => _receivables; set => Set(ref _receivables, value); }
-        private string _fHQCanApprove;
-        public string FHQCanApprove { get => _fHQCanApprove; set => Set(ref _fHQCanApprove, value); }
-        private string _aRQuSysRemove;
-        public string ARQuSysRemove { get => _aRQuSysRemove; set => Set(ref _aRQuSysRemove, value); }
-        private string _coAdmin;
-        public string CoAdmin { get => _coAdmin; set => Set(ref _coAdmin, value); }
-        private string _coFileHandle;
-        public string CoFileHandle { get => _coFileHandle; set => Set(ref _coFileHandle, value); }
+        private bool _transTab;
+        public bool TransTab { get => _transTab; set => Set(ref _transTab, value); }
+        private bool _aPPurch;
+        public bool APPurch { get => _aPPurch; set => Set(ref _aPPurch, value); }
+        private bool _aPOrders;
+        public bool APOrders { get => _aPOrders; set => Set(ref _aPOrders, value); }
+        private bool _aPReq;
+        public bool APReq { get => _aPReq; set => Set(ref _aPReq, value); }
+        private bool _approvePurchaseQuotes;
+        public bool ApprovePurchaseQuotes { get => _approvePurchaseQuotes; set => Set(ref _approvePurchaseQuotes, value); }
+        private bool _approveInventoryRequistion;
+        public bool ApproveInventoryRequistion { get => _approveInventoryRequistion; set => Set(ref _approveInventoryRequistion, value); }
+        private bool _payPayments;
+        public bool PayPayments { get => _payPayments; set => Set(ref _payPayments, value); }
+        private bool _aROrders;
+        public bool AROrders { get => _aROrders; set => Set(ref _aROrders, value); }
+        private bool _aRLayby;
+        public bool ARLayby { get => _aRLayby; set => Set(ref _aRLayby, value); }
+        private bool _aRSales;
+        public bool ARSales { get => _aRSales; set => Set(ref _aRSales, value); }
+        private bool _aRQuotes;
+        public bool ARQuotes { get => _aRQuotes; set => Set(ref _aRQuotes, value); }
+        private bool _recReceipts;
+        public bool RecReceipts { get => _recReceipts; set => Set(ref _recReceipts, value); }
+        private bool _top20;
+        public bool Top20 { get => _top20; set => Set(ref _top20, value); }
+        private bool _receivables;
+        public bool Receivables { get => _receivables; set => Set(ref _receivables, value); }
+        private bool _fHQCanApprove;
+        public bool FHQCanApprove { get => _fHQCanApprove; set => Set(ref _fHQCanApprove, value); }
+        private bool _aRQuSysRemove;
+        public bool ARQuSysRemove { get => _aRQuSysRemove; set => Set(ref _aRQuSysRemove, value); }
+        private bool _coAdmin;
+        public bool CoAdmin { get => _coAdmin; set => Set(ref _coAdmin, value); }
+        private bool _coFileHandle;
+        public bool CoFileHandle { get => _coFileHandle; set => Set(ref _coFileHandle, value); }
         private bool _trackUser;
         public bool TrackUser { get => _trackUser; set => Set(ref _trackUser, value); }
         private bool _mobPerformanceDashboard;
@@ -2818,8 +2818,8 @@ namespace Palladium.Entities
         public bool HasAnyAP { get => _hasAnyAP; set => Set(ref _hasAnyAP, value); }
         private bool _hasAnyPayablesReports;
         public bool HasAnyPayablesReports { get => _hasAnyPayablesReports; set => Set(ref _hasAnyPayablesReports, value); }
-        private string _dashAP;
-        public string DashAP { get => _dashAP; set => Set(ref _dashAP, value); }
+        private bool _dashAP;
+        public bool DashAP { get => _dashAP; set => Set(ref _dashAP, value); }
         private bool _hasAnyAR;
         public bool HasAnyAR { get => _hasAnyAR; set => Set(ref _hasAnyAR, value); }
         private bool _hasAnyReceivablesReports;
@@ -2882,8 +2882,8 @@ namespace Palladium.Entities
         public bool HasAnyFixedAssets { get => _hasAnyFixedAssets; set => Set(ref _hasAnyFixedAssets, value); }
         private bool _hasAnyFixedAssetsReports;
         public bool HasAnyFixedAssetsReports { get => _hasAnyFixedAssetsReports; set => Set(ref _hasAnyFixedAssetsReports, value); }
-        private string _mainSum;
-        public string MainSum { get => _mainSum; set => Set(ref _mainSum, value); }
+        private bool _mainSum;
+        public bool MainSum { get => _mainSum; set => Set(ref _mainSum, value); }
         private bool _hasAnyDashboards;
         public bool HasAnyDashboards { get => _hasAnyDashboards; set => Set(ref _hasAnyDashboards, value); }
         private bool _dashMain;
@@ -2896,8 +2896,8 @@ namespace Palladium.Entities
         public bool BICubeEdit { get => _bICubeEdit; set => Set(ref _bICubeEdit, value); }
         private bool _bICubeDelete;
         public bool BICubeDelete { get => _bICubeDelete; set => Set(ref _bICubeDelete, value); }
-        private string _pOSCash;
-        public string POSCash { get => _pOSCash; set => Set(ref _pOSCash, value); }
+        private bool _pOSCash;
+        public bool POSCash { get => _pOSCash; set => Set(ref _pOSCash, value); }
         private bool _dashManage;
         public bool DashManage { get => _dashManage; set => Set(ref _dashManage, value); }
         private bool _bIViewAdd;
@@ -2910,22 +2910,22 @@ namespace Palladium.Entities
         public bool ARChangeCustOnSO { get => _aRChangeCustOnSO; set => Set(ref _aRChangeCustOnSO, value); }
         private bool _aRChangeCustOnSQ;
         public bool ARChangeCustOnSQ { get => _aRChangeCustOnSQ; set => Set(ref _aRChangeCustOnSQ, value); }
-        private string _aRCreditRequestsRemove;
-        public string ARCreditRequestsRemove { get => _aRCreditRequestsRemove; set => Set(ref _aRCreditRequestsRemove, value); }
-        private string _aROrdersRemove;
-        public string AROrdersRemove { get => _aROrdersRemove; set => Set(ref _aROrdersRemove, value); }
+        private bool _aRCreditRequestsRemove;
+        public bool ARCreditRequestsRemove { get => _aRCreditRequestsRemove; set => Set(ref _aRCreditRequestsRemove, value); }
+        private bool _aROrdersRemove;
+        public bool AROrdersRemove { get => _aROrdersRemove; set => Set(ref _aROrdersRemove, value); }
         private bool _wSProcessJobRemove;
         public bool WSProcessJobRemove { get => _wSProcessJobRemove; set => Set(ref _wSProcessJobRemove, value); }
-        private string _aRQuotesRemove;
-        public string ARQuotesRemove { get => _aRQuotesRemove; set => Set(ref _aRQuotesRemove, value); }
+        private bool _aRQuotesRemove;
+        public bool ARQuotesRemove { get => _aRQuotesRemove; set => Set(ref _aRQuotesRemove, value); }
         private bool _wSQuoteRemove;
         public bool WSQuoteRemove { get => _wSQuoteRemove; set => Set(ref _wSQuoteRemove, value); }
         private bool _aRChangeCenter;
         public bool ARChangeCenter { get => _aRChangeCenter; set => Set(ref _aRChangeCenter, value); }
         private bool _gLLRTranEntryType;
         public bool GLLRTranEntryType { get => _gLLRTranEntryType; set => Set(ref _gLLRTranEntryType, value); }
-        private string _recReceiptsReversal;
-        public string RecReceiptsReversal { get => _recReceiptsReversal; set => Set(ref _recReceiptsReversal, value); }
+        private bool _recReceiptsReversal;
+        public bool RecReceiptsReversal { get => _recReceiptsReversal; set => Set(ref _recReceiptsReversal, value); }
         private bool _wSReceiptsReversal;
         public bool WSReceiptsReversal { get => _wSReceiptsReversal; set => Set(ref _wSReceiptsReversal, value); }
         private bool _wSPrintPreview;
@@ -2942,16 +2942,16 @@ namespace Palladium.Entities
         public bool WSAllowCreditNotesAndRequestItems { get => _wSAllowCreditNotesAndRequestItems; set => Set(ref _wSAllowCreditNotesAndRequestItems, value); }
         private bool _wSReceipts;
         public bool WSReceipts { get => _wSReceipts; set => Set(ref _wSReceipts, value); }
-        private string _pOS;
-        public string POS { get => _pOS; set => Set(ref _pOS, value); }
+        private bool _pOS;
+        public bool POS { get => _pOS; set => Set(ref _pOS, value); }
         private bool _pOSDrop;
         public bool POSDrop { get => _pOSDrop; set => Set(ref _pOSDrop, value); }
         private bool _pOSTerminalSetup;
         public bool POSTerminalSetup { get => _pOSTerminalSetup; set => Set(ref _pOSTerminalSetup, value); }
         private bool _pOSTerminalSetupList;
         public bool POSTerminalSetupList { get => _pOSTerminalSetupList; set => Set(ref _pOSTerminalSetupList, value); }
-        private string _pOSProfileMenu;
-        public string POSProfileMenu { get => _pOSProfileMenu; set => Set(ref _pOSProfileMenu, value); }
+        private bool _pOSProfileMenu;
+        public bool POSProfileMenu { get => _pOSProfileMenu; set => Set(ref _pOSProfileMenu, value); }
         private bool _pOSEnableEditDiscount;
         public bool POSEnableEditDiscount { get => _pOSEnableEditDiscount; set => Set(ref _pOSEnableEditDiscount, value); }
         private bool _aRChangeCustOnLB;
@@ -3076,8 +3076,8 @@ namespace Palladium.Entities
         public bool WSServiceHistory { get => _wSServiceHistory; set => Set(ref _wSServiceHistory, value); }
         private bool _mFReverseJobs;
         public bool MFReverseJobs { get => _mFReverseJobs; set => Set(ref _mFReverseJobs, value); }
-        private decimal _mFReverseJobEditQty;
-        public decimal MFReverseJobEditQty { get => _mFReverseJobEditQty; set => Set(ref _mFReverseJobEditQty, value); }
+        private bool _mFReverseJobEditQty;
+        public bool MFReverseJobEditQty { get => _mFReverseJobEditQty; set => Set(ref _mFReverseJobEditQty, value); }
         private bool _wRShipmentReport;
         public bool WRShipmentReport { get => _wRShipmentReport; set => Set(ref _wRShipmentReport, value); }
         private bool _isMobileSalesInvoice;
@@ -3876,20 +3876,20 @@ namespace Palladium.Entities
         public ProcessDocEntity ProcessDocEntity { get => _processDocEntity; set => Set(ref _processDocEntity, value); }
         private string _existingJobNumber;
         public string ExistingJobNumber { get => _existingJobNumber; set => Set(ref _existingJobNumber, value); }
-        private string _paymentPlanTenderTypeEntities;
-        public string PaymentPlanTenderTypeEntities { get => _paymentPlanTenderTypeEntities; set => Set(ref _paymentPlanTenderTypeEntities, value); }
-        private ProcessDocDTEntity _processDocDTEntity;
-        public ProcessDocDTEntity ProcessDocDTEntity { get => _processDocDTEntity; set => Set(ref _processDocDTEntity, value); }
+        private List<TenderTypesEntity> _paymentPlanTenderTypeEntities;
+        public List<TenderTypesEntity> PaymentPlanTenderTypeEntities { get => _paymentPlanTenderTypeEntities; set => Set(ref _paymentPlanTenderTypeEntities, value); }
+        private ObservableCollection<ProcessDocDTEntity> _processDocDTEntity;
+        public ObservableCollection<ProcessDocDTEntity> ProcessDocDTEntity { get => _processDocDTEntity; set => Set(ref _processDocDTEntity, value); }
         private bool _isWQToPJ;
         public bool IsWQToPJ { get => _isWQToPJ; set => Set(ref _isWQToPJ, value); }
         private string _existingQuoteNumber;
         public string ExistingQuoteNumber { get => _existingQuoteNumber; set => Set(ref _existingQuoteNumber, value); }
         private bool _isPJBToIJB;
         public bool IsPJBToIJB { get => _isPJBToIJB; set => Set(ref _isPJBToIJB, value); }
-        private string _requisitionHelperEntityFromIR;
-        public string RequisitionHelperEntityFromIR { get => _requisitionHelperEntityFromIR; set => Set(ref _requisitionHelperEntityFromIR, value); }
-        private ObservableCollection<InvExtBinEntity> _listInvBinExtRowid;
-        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
+        private RequisitionHelperEntity _requisitionHelperEntityFromIR;
+        public RequisitionHelperEntity RequisitionHelperEntityFromIR { get => _requisitionHelperEntityFromIR; set => Set(ref _requisitionHelperEntityFromIR, value); }
+        private List<InvExtBinEntity> _listInvBinExtRowid;
+        public List<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
         private string _selectedStatusType;
         public string SelectedStatusType { get => _selectedStatusType; set => Set(ref _selectedStatusType, value); }
         private string _tempGuid;
@@ -3904,8 +3904,8 @@ namespace Palladium.Entities
         public bool IsISTerm { get => _isISTerm; set => Set(ref _isISTerm, value); }
         private bool _isSplitPmtUsed;
         public bool IsSplitPmtUsed { get => _isSplitPmtUsed; set => Set(ref _isSplitPmtUsed, value); }
-        private ObservableCollection<TenderTypesEntity> _selectedPayment;
-        public ObservableCollection<TenderTypesEntity> SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
+        private string _selectedPayment;
+        public string SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
         private string _accountNumber;
         public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private bool _isOnAccount;
@@ -3916,8 +3916,8 @@ namespace Palladium.Entities
         public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private bool _pL_DepartmentsEnabled;
         public bool PL_DepartmentsEnabled { get => _pL_DepartmentsEnabled; set => Set(ref _pL_DepartmentsEnabled, value); }
-        private string _splitPaymentTenderTypeEntities;
-        public string SplitPaymentTenderTypeEntities { get => _splitPaymentTenderTypeEntities; set => Set(ref _splitPaymentTenderTypeEntities, value); }
+        private ObservableCollection<TenderTypesEntity> _splitPaymentTenderTypeEntities;
+        public ObservableCollection<TenderTypesEntity> SplitPaymentTenderTypeEntities { get => _splitPaymentTenderTypeEntities; set => Set(ref _splitPaymentTenderTypeEntities, value); }
         private decimal _splitPaymentCashAmount;
         public decimal SplitPaymentCashAmount { get => _splitPaymentCashAmount; set => Set(ref _splitPaymentCashAmount, value); }
         private decimal _splitPaymentChangeAmount;
@@ -3940,8 +3940,8 @@ namespace Palladium.Entities
         public string GlLinkedAccountWorkshop { get => _glLinkedAccountWorkshop; set => Set(ref _glLinkedAccountWorkshop, value); }
         private string _linkedAccountWorkInProgress;
         public string LinkedAccountWorkInProgress { get => _linkedAccountWorkInProgress; set => Set(ref _linkedAccountWorkInProgress, value); }
-        private string _gLHelper;
-        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
+        private GLEntryHelperEntity _gLHelper;
+        public GLEntryHelperEntity GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
         private string _pL_HomeCurrencyCode;
         public string PL_HomeCurrencyCode { get => _pL_HomeCurrencyCode; set => Set(ref _pL_HomeCurrencyCode, value); }
         private bool _taxNotSetup;
@@ -3950,22 +3950,22 @@ namespace Palladium.Entities
         public decimal OrderTotalNonAccountPaymentPlanDeposit { get => _orderTotalNonAccountPaymentPlanDeposit; set => Set(ref _orderTotalNonAccountPaymentPlanDeposit, value); }
         private DateTime _dueDate;
         public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
-        private string _selectedPaymentIndex;
-        public string SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
+        private int _selectedPaymentIndex;
+        public int SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
         private string _selectedDepartment;
         public string SelectedDepartment { get => _selectedDepartment; set => Set(ref _selectedDepartment, value); }
-        private string _selectedDepartmentIndex;
-        public string SelectedDepartmentIndex { get => _selectedDepartmentIndex; set => Set(ref _selectedDepartmentIndex, value); }
+        private int _selectedDepartmentIndex;
+        public int SelectedDepartmentIndex { get => _selectedDepartmentIndex; set => Set(ref _selectedDepartmentIndex, value); }
         private string _currentUserRCNumber;
         public string CurrentUserRCNumber { get => _currentUserRCNumber; set => Set(ref _currentUserRCNumber, value); }
         private bool _isERPAR;
         public bool IsERPAR { get => _isERPAR; set => Set(ref _isERPAR, value); }
         private bool _isActivateERPIntegration;
         public bool IsActivateERPIntegration { get => _isActivateERPIntegration; set => Set(ref _isActivateERPIntegration, value); }
-        private string _serialNumberAdjusts;
-        public string SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
-        private string _invoiceData;
-        public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
+        private List<SerialNumberAdjustEntity> _serialNumberAdjusts;
+        public List<SerialNumberAdjustEntity> SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
+        private InvoiceDocEntity _invoiceData;
+        public InvoiceDocEntity InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
         private bool _isDTLinesChanged;
         public bool IsDTLinesChanged { get => _isDTLinesChanged; set => Set(ref _isDTLinesChanged, value); }
         private string _inventoryRequisitionDocNumber;
@@ -3980,8 +3980,8 @@ namespace Palladium.Entities
         public bool IsAdjustWithoutChangeInQty { get => _isAdjustWithoutChangeInQty; set => Set(ref _isAdjustWithoutChangeInQty, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private string _sOClear;
-        public string SOClear { get => _sOClear; set => Set(ref _sOClear, value); }
+        private SOConvert _sOClear;
+        public SOConvert SOClear { get => _sOClear; set => Set(ref _sOClear, value); }
         private List<AuthorizeTrackingEntity> _authorizeTrackingList;
         public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get => _authorizeTrackingList; set => Set(ref _authorizeTrackingList, value); }
         private string _vATNoText;
@@ -4120,12 +4120,12 @@ namespace Palladium.Entities
 
     public partial class YearEndReturnDataEntity : BaseEntity
     {
-        private string _proposedYearStart;
-        public string ProposedYearStart { get => _proposedYearStart; set => Set(ref _proposedYearStart, value); }
-        private string _proposedYearEnd;
-        public string ProposedYearEnd { get => _proposedYearEnd; set => Set(ref _proposedYearEnd, value); }
-        private string _earliest;
-        public string Earliest { get => _earliest; set => Set(ref _earliest, value); }
+        private DateTime _proposedYearStart;
+        public DateTime ProposedYearStart { get => _proposedYearStart; set => Set(ref _proposedYearStart, value); }
+        private DateTime _proposedYearEnd;
+        public DateTime ProposedYearEnd { get => _proposedYearEnd; set => Set(ref _proposedYearEnd, value); }
+        private DateTime _earliest;
+        public DateTime Earliest { get => _earliest; set => Set(ref _earliest, value); }
     }
 
     public partial class vw_PO_Vendor_MonthlyEntity : BaseEntity

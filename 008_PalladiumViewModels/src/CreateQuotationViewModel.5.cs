@@ -6,6 +6,7 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.DataAccess.Repository.Workshop;
 using Palladium.Entities;
+using CommonEntity = Palladium.Entities.CommonEntity;
 using Palladium.Report.CS;
 using NorreLio.Palladium.Common.Tax;
 using System;

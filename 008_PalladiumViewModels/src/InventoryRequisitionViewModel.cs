@@ -72,6 +72,7 @@ namespace Palladium.ViewModels
         private bool _isBuyoutCostEnabled;
         private bool _isEnabledBin;
         private bool _isEnabledLocation;
+        private enum EnumQtyType { QtyOnHand }
         private EnumQtyType EnumCurrentQtyType;
         private bool _isAllowNegInv;
         private int _rowId;

@@ -8,6 +8,7 @@ using GalaSoft.MvvmLight.Command;
 using GrapeCity.ActiveReports;
 using GrapeCity.ActiveReports.Document;
 using Palladium.Common;
+using Enums = Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;

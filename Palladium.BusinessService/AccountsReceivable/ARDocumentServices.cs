@@ -64,7 +64,7 @@ namespace Palladium.BusinessService.AccountsReceivable
             using (var db = Open(true))
             {
                 db.Execute("INSERT INTO tblInvoiceDoc (strInvDocID, dteSystemDate, dteJournalDate, strCustName, strReference, decSubTotal, decVAT, decTotal, strTerm, strNotes, bitReserved, bitPrinted, bitEmailed) VALUES (@SQDoc, GETDATE(), @SQDate, @SQCust, @SQRef, @SQSub, 0, @SQTotal, @SQTerm, @SQNotes, @SQReserved, 0, 0)",
-                    new { SQDoc = doc.InvDocID, SQDate = doc.JournalDate ?? DateTime.Today, SQCust = doc.CustName, SQRef = doc.Reference, SQSub = doc.SubTotal, SQTotal = doc.Total, SQTerm = doc.Term, SQNotes = doc.Notes, SQReserved = !isCheckedInvoice });
+                    new { SQDoc = doc.InvDocID, SQDate = doc.JournalDate == default(DateTime) ? DateTime.Today : doc.JournalDate, SQCust = doc.CustName, SQRef = doc.Reference, SQSub = doc.SubTotal, SQTotal = doc.Total, SQTerm = doc.Term, SQNotes = doc.Notes, SQReserved = !isCheckedInvoice });
                 if (db.Execute("UPDATE tblLastIDs SET lngInvNumber = @SQNum WHERE ISNULL(lngInvNumber, 0) < @SQNum", new { SQNum = nextId }) == 0 && db.Scalar<int>("SELECT COUNT(*) FROM tblLastIDs") == 0)
                     db.Execute("INSERT INTO tblLastIDs (lngInvNumber) VALUES (@SQNum)", new { SQNum = nextId });
                 db.Commit();

@@ -5,6 +5,7 @@ using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
+using InventoryNotFoundException = Palladium.Common.Helpers.InventoryNotFoundException;
 using Palladium.Entities;
 
 namespace Palladium.BusinessService.AccountsReceivable

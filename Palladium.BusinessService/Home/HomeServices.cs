@@ -38,7 +38,11 @@ namespace Palladium.BusinessService.Home
                 {
                     case 1:
                         db.Execute("INSERT INTO tblCubeViews (strViewName, strSQLViewName, strDesc, bitCustomView) VALUES (@SQstrViewName, @SQstrSQLViewName, @SQstrDesc, @SQbitCustomView)", view);
-                        db.Execute("INSERT INTO tblUsersCubes (strUserName, strCubeName, blnIsAvailable) VALUES (@SQstrUserName, @SQstrViewName, 1)", view);
+                        if (businessIntelligenceEntity.UserCubeList == null)
+                            db.Execute("INSERT INTO tblUsersCubes (strUserName, strCubeName, blnIsAvailable) VALUES (@SQstrUserName, @SQstrViewName, 1)", view);
+                        else
+                            foreach (var userCube in businessIntelligenceEntity.UserCubeList)
+                                db.Execute("INSERT INTO tblUsersCubes (strUserName, strCubeName, blnIsAvailable) VALUES (@SQstrUserName, @SQstrCubeName, @SQblnIsAvailable)", new { SQstrUserName = userCube.UserName, SQstrCubeName = userCube.CubeName, SQblnIsAvailable = userCube.IsActive });
                         break;
                     case 2:
                         db.Execute("UPDATE tblCubeViews SET strViewName = @SQstrViewName, strSQLViewName = ISNULL(@SQstrSQLViewName, strSQLViewName), strDesc = @SQstrDesc, bitCustomView = @SQbitCustomView WHERE strViewName = @SQstrOldViewName", view);
@@ -63,8 +67,7 @@ namespace Palladium.BusinessService.Home
     /// <summary>The company file cabinet (tblFiles).</summary>
     public class FileCabinetService : ServiceBase
     {
-        // strType holds the file's kind as text; the entity's Type is a number, so it is not carried.
-        private const string Map = "imgFile=File,strType=";
+        private const string Map = "imgFile=File";
 
         public IEnumerable<FileEntity> GetFiles()
         {

@@ -10,17 +10,22 @@ using Palladium.BusinessService.Workshop.Interface;
 namespace Palladium.BusinessService
 {
     /// <summary>What several workshop forms share: a type's optional fields and the next serviceable item number.</summary>
-    public class CommonWorkshopService : ServiceBase
+    public partial class CommonWorkshopService : ServiceBase
     {
         public IEnumerable<ServiceableItemTypeOptFieldsEntity> GetServiceableItemTypeOptFieldsFromCode(long serviceableItemId)
         {
             return Query<ServiceableItemTypeOptFieldsEntity>("SELECT * FROM tblWSServiceableItemTypeOptFields WHERE ServiceableItemTypeId = @SQId ORDER BY DisplayOrder, FieldId", new { SQId = serviceableItemId });
         }
 
-        /// <summary>The number the next serviceable item gets (one past tblWSLastIDs.lngSINumber).</summary>
+        /// <summary>
+        /// The numbers the next serviceable item, workshop quote, process job, invoice job and
+        /// inventory requisition get (one past the last ones in tblWSLastIDs).
+        /// </summary>
         public LastIDEntity GetNextServiceableItemNumber()
         {
-            return new LastIDEntity { SINumber = (Scalar<long>("SELECT ISNULL(MAX(lngSINumber), 0) FROM tblWSLastIDs") + 1).ToString() };
+            var last = Query<LastIDEntity>("SELECT ISNULL(MAX(lngWQNumber), 0) + 1 AS WQNumber, ISNULL(MAX(lngPJBNumber), 0) + 1 AS PJBNumber, ISNULL(MAX(lngIJBNumber), 0) + 1 AS IJBNumber, ISNULL(MAX(lngIRNumber), 0) + 1 AS IRNumber FROM tblWSLastIDs").FirstOrDefault() ?? new LastIDEntity();
+            last.SINumber = (Scalar<long>("SELECT ISNULL(MAX(lngSINumber), 0) FROM tblWSLastIDs") + 1).ToString();
+            return last;
         }
     }
 

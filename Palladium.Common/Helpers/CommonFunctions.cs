@@ -456,7 +456,7 @@ namespace Palladium.Common.Helpers
         }
 
         /// <summary>Reads the first sheet of an Excel file, or a delimited text file when <paramref name="isExcel"/> is false.</summary>
-        public static DataTable GetDataTableFromExcel(string fileName, bool hasHeaderRow, bool isExcel)
+        public static DataTable GetDataTableFromExcel(string fileName, bool hasHeaderRow, bool isExcel = true)
         {
             return isExcel ? ExportExcelToDataTable(fileName, hasHeaderRow) : ReadDelimited(fileName, hasHeaderRow ? 1 : 0);
         }

@@ -20,4 +20,22 @@ namespace Palladium.Common.Helpers
         {
         }
     }
+
+    /// <summary>The cost-centre allocation of a journal is incomplete or its template is missing.</summary>
+    internal class CentersAllocationException : NorreLio.Palladium.Common.Settings.CentersAllocationException
+    {
+        public CentersAllocationException(string message)
+            : base(message)
+        {
+        }
+    }
+
+    /// <summary>An item the document or import names is not in inventory.</summary>
+    internal class InventoryNotFoundException : NorreLio.Palladium.Common.Settings.InventoryNotFoundException
+    {
+        public InventoryNotFoundException(string message)
+            : base(message)
+        {
+        }
+    }
 }

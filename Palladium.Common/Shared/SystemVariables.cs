@@ -243,7 +243,7 @@ namespace Palladium.Common.Shared
         public const string ErrorMessageForNumberDate = "Error message for number date: {0}, {1}.";
         public const string ErrorMessageForNumeric = "{0} {1} must contain digits only.";
         public const string ExcelSheetBlankMessage = "The Excel sheet is blank.";
-        public static bool ExclusiveMode { get; set; }
+        public const string ExclusiveMode = "The company is in exclusive mode. Do you want to release exclusive mode before closing?";
         public const string ExclusiveModeFailedMessage = "Exclusive mode failed.";
         public const string ExclusiveModePreventOtherUsers = "Exclusive mode prevent other users.";
         public const string ExclusiveModeReleaseWarning = "Do you want to release exclusive mode?";

@@ -3,7 +3,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 Imports System.ComponentModel
 Imports System.Drawing
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 	''' <summary>
 	''' The six classes in this file differ only in the report type they create, so a change to
 	''' caching or logon behaviour belongs in all of them. The toolbox icon is the report.bmp

@@ -4,7 +4,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports System
 Imports System.ComponentModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <ToolboxBitmapAttribute(GetType(ExportOptions), "report.bmp")> _
 Public Class CachedcrPendingPO
     Inherits Component

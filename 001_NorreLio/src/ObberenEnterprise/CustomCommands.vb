@@ -1,6 +1,6 @@
 Imports System.Windows.Input
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
     Public NotInheritable Class CustomCommands
         ''' <summary>
         ''' Private so no instance can be created; the class only holds shared commands.

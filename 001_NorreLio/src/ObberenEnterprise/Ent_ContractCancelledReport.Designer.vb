@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Ent_ContractCancelledReport
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -15,7 +15,7 @@ Partial Public Class Ent_ContractCancelledReport
     Private WithEvents PageHeader1 As GrapeCity.ActiveReports.SectionReportModel.PageHeader
     Private WithEvents Detail1 As GrapeCity.ActiveReports.SectionReportModel.Detail
     Private WithEvents PageFooter1 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
-    Friend WithEvents DsContract1 As NorreLio.ObberenEnterprise.dsContract
+    Friend WithEvents DsContract1 As NorreLio.PalladiumEnterprise.dsContract
     Private WithEvents txtCoName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtCoAddress11 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtCoAddress21 As GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -70,10 +70,10 @@ Partial Public Class Ent_ContractCancelledReport
     Friend WithEvents strShipTo As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents strDiscFormatted As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents strVATFormatted As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsContractCancellation1 As NorreLio.ObberenEnterprise.dsContractCancellation
+    Friend WithEvents DsContractCancellation1 As NorreLio.PalladiumEnterprise.dsContractCancellation
     Private WithEvents txtContractTo As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox7 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsContractCancellation2 As NorreLio.ObberenEnterprise.dsContractCancellation
+    Friend WithEvents DsContractCancellation2 As NorreLio.PalladiumEnterprise.dsContractCancellation
     Private WithEvents txtShipTo As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox8 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Line1 As GrapeCity.ActiveReports.SectionReportModel.Line
@@ -262,7 +262,7 @@ Partial Public Class Ent_ContractCancelledReport
         Me.strShipTo = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.strDiscFormatted = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.strVATFormatted = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsContractCancellation2 = New NorreLio.ObberenEnterprise.dsContractCancellation()
+        Me.DsContractCancellation2 = New NorreLio.PalladiumEnterprise.dsContractCancellation()
         CType(Me.txtCoName1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtCoAddress11, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtCoAddress21, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Summary description for Ent_ContractReconcilationReport.
 '''</summary>
@@ -66,7 +66,7 @@ Public Class Ent_ContractReconcilationReport
         Me.GroupTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupTotal2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Line19 = New GrapeCity.ActiveReports.SectionReportModel.Line()
-        Me.DsContractReconcilation1 = New NorreLio.ObberenEnterprise.dsContractReconcilation()
+        Me.DsContractReconcilation1 = New NorreLio.PalladiumEnterprise.dsContractReconcilation()
         Me.CrossSectionLine2 = New GrapeCity.ActiveReports.SectionReportModel.CrossSectionLine()
         Me.CrossSectionLine1 = New GrapeCity.ActiveReports.SectionReportModel.CrossSectionLine()
         Me.CrossSectionLine3 = New GrapeCity.ActiveReports.SectionReportModel.CrossSectionLine()
@@ -678,7 +678,7 @@ Public Class Ent_ContractReconcilationReport
     ''' The report reads table "tblContractReconcilation1" of this data set. Its columns must keep
     ''' the DataField names used here, or the fields print blank.
     ''' </summary>
-    Friend WithEvents DsContractReconcilation1 As NorreLio.ObberenEnterprise.dsContractReconcilation
+    Friend WithEvents DsContractReconcilation1 As NorreLio.PalladiumEnterprise.dsContractReconcilation
     Friend WithEvents txtBalance1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Friend WithEvents txtBalance21 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Friend WithEvents txtstrContDocID1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

@@ -2,7 +2,7 @@ Imports C1.C1Pdf
 Imports System.Drawing.Printing
 Imports C1.Win.C1FlexGrid
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Cuts each grid into pictures at columns and rows whose UserData is "*". The last column and row
 ''' always close a block, so unmarked grids give one picture each.

@@ -5,7 +5,7 @@ Imports System.Windows.Media.Imaging
 Imports System.Windows.Media
 Imports System.Windows
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Friend NotInheritable Class ImageHelper
 
     ''' <summary>

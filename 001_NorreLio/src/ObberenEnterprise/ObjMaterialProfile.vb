@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' One stock item's planning profile. Every instance builds its own list of budget frequency
 ''' choices, so changing one profile's list leaves other profiles unchanged.

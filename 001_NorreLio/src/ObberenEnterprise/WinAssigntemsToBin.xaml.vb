@@ -3,7 +3,7 @@ Imports System.Windows.Controls
 Imports Obberen.Controls.PalComponents
 Imports Obberen.DAL
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Dialog that marks which items may be stored in one bin at one location. When PL_BinAllow is
 ''' False, an item may have only one bin, and the dialog blocks or confirms moves away from other

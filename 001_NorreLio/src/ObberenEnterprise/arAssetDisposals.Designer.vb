@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arAssetDisposals
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -40,7 +40,7 @@ Partial Public Class arAssetDisposals
     Private WithEvents Label7 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsAssetDisposals1 As NorreLio.ObberenEnterprise.dsAssetDisposals
+    Friend WithEvents DsAssetDisposals1 As NorreLio.PalladiumEnterprise.dsAssetDisposals
     Friend WithEvents decAccumulatedDepreciation1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtSubTotalPurchasePrice As GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -100,7 +100,7 @@ Partial Public Class arAssetDisposals
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsAssetDisposals1 = New NorreLio.ObberenEnterprise.dsAssetDisposals()
+        Me.DsAssetDisposals1 = New NorreLio.PalladiumEnterprise.dsAssetDisposals()
         CType(Me.strAssetCode1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.strAssetDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.decQuantity1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arAssetEfficiency
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -31,7 +31,7 @@ Partial Public Class arAssetEfficiency
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNamestrAssetType1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsAssetEfficiency1 = New NorreLio.ObberenEnterprise.dsAssetEfficiency()
+        Me.DsAssetEfficiency1 = New NorreLio.PalladiumEnterprise.dsAssetEfficiency()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -331,7 +331,7 @@ Partial Public Class arAssetEfficiency
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsAssetEfficiency1 As NorreLio.ObberenEnterprise.dsAssetEfficiency
+    Friend WithEvents DsAssetEfficiency1 As NorreLio.PalladiumEnterprise.dsAssetEfficiency
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,6 +1,6 @@
 Imports NorreLio.ObberenEnterprise
-Imports NorreLio.ObberenEnterprise.ObberenControls
-Namespace NorreLio.ObberenEnterprise
+Imports NorreLio.PalladiumEnterprise.ObberenControls
+Namespace NorreLio.PalladiumEnterprise
 Public Class arAssetEfficiency
     Dim srEffic As New arAssetEfficiencySR
     Private Sub arAssetEfficiency_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

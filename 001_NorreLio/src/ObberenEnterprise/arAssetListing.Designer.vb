@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arAssetListing
 	Inherits GrapeCity.ActiveReports.SectionReport
@@ -84,7 +84,7 @@ Partial Public Class arAssetListing
 		Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-		Me.DsAssetListing1 = New NorreLio.ObberenEnterprise.dsAssetListing()
+		Me.DsAssetListing1 = New NorreLio.PalladiumEnterprise.dsAssetListing()
 		CType(Me.strAssetCode1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.strAssetDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.decQuantity1, System.ComponentModel.ISupportInitialize).BeginInit()

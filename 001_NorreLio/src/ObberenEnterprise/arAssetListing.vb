@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arAssetListing
 
     Private Sub arAssetListing_ReportStart(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart

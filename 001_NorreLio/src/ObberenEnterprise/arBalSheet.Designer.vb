@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arBalSheet
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -44,7 +44,7 @@ Partial Public Class arBalSheet
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsBalSheet1 = New NorreLio.ObberenEnterprise.dsBalSheet()
+        Me.DsBalSheet1 = New NorreLio.PalladiumEnterprise.dsBalSheet()
         Me.LiabEquity = New GrapeCity.ActiveReports.Data.Field()
         Me.DecimalSpaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -472,7 +472,7 @@ Partial Public Class arBalSheet
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents AsAt As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsBalSheet1 As NorreLio.ObberenEnterprise.dsBalSheet
+    Friend WithEvents DsBalSheet1 As NorreLio.PalladiumEnterprise.dsBalSheet
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents LiabEquity As GrapeCity.ActiveReports.Data.Field
     Friend WithEvents DecimalSpaces As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arBalSheet
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As System.Object, e As System.EventArgs) Handles GroupHeaderSection1.Format

@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Public Class arBalSheetDept
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -238,7 +238,7 @@ Public Class arBalSheetDept
     Private WithEvents GroupHeaderSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents AccountClass1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsBalSheetDept1 As NorreLio.ObberenEnterprise.dsBalSheetDept
+    Friend WithEvents DsBalSheetDept1 As NorreLio.PalladiumEnterprise.dsBalSheetDept
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents AsAt As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -296,7 +296,7 @@ Public Class arBalSheetDept
         Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsBalSheetDept1 = New NorreLio.ObberenEnterprise.dsBalSheetDept()
+        Me.DsBalSheetDept1 = New NorreLio.PalladiumEnterprise.dsBalSheetDept()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Department = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arBillOfMaterialsSR
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -47,7 +47,7 @@ Partial Class arBillOfMaterialsSR
         Me.TextBox4 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.txtSumOfReqCost = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Line1 = New GrapeCity.ActiveReports.SectionReportModel.Line()
-        Me.DsBillOfMaterialsSummary1 = New NorreLio.ObberenEnterprise.dsBillOfMaterialsSummary()
+        Me.DsBillOfMaterialsSummary1 = New NorreLio.PalladiumEnterprise.dsBillOfMaterialsSummary()
         Me.GroupHeader2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupFooter2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         CType(Me.txtSRHeader, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -543,7 +543,7 @@ Partial Class arBillOfMaterialsSR
     Private WithEvents GroupFooter1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents TextBox4 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtSumOfReqCost As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsBillOfMaterialsSummary1 As NorreLio.ObberenEnterprise.dsBillOfMaterialsSummary
+    Friend WithEvents DsBillOfMaterialsSummary1 As NorreLio.PalladiumEnterprise.dsBillOfMaterialsSummary
     Private WithEvents GroupHeader2 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupFooter2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Friend WithEvents decOnHand1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

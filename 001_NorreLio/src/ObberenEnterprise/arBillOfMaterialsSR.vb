@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Sub-report for the summary of components. Its rows come from tblSummaryOfComponents. The group
 ''' footer subtotals decCost per group.

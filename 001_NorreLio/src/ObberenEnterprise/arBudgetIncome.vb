@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arBudgetIncome
     Private dal As Global.Obberen.DAL.DAL
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Designer-managed report. Detail rows are grouped by GroupSeq, then Type, then intAccClass,
 ''' matching the order sections are added. Code-behind supplies captions, column visibility, links
@@ -81,7 +81,7 @@ Public Class arBudgetIncomeDept
         Me.GroupHeaderSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader
         Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.GroupFooterSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-        Me.DsBudgetIncome1 = New NorreLio.ObberenEnterprise.dsBudgetIncome
+        Me.DsBudgetIncome1 = New NorreLio.PalladiumEnterprise.dsBudgetIncome
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -955,7 +955,7 @@ Public Class arBudgetIncomeDept
     Private WithEvents GroupHeaderSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents AccountClass1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsBudgetIncome1 As NorreLio.ObberenEnterprise.dsBudgetIncome
+    Friend WithEvents DsBudgetIncome1 As NorreLio.PalladiumEnterprise.dsBudgetIncome
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents CrossSectionBox1 As GrapeCity.ActiveReports.SectionReportModel.CrossSectionBox

@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Aggregates
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' The code-behind for the comparative income statement. It accumulates the per-bucket totals
 ''' during detail formatting and writes the derived profit lines into the GroupSeq footers.

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Summary description for arBulkRFQ.
 '''</summary>
@@ -48,7 +48,7 @@ Partial Public Class arBulkRFQ
         Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter
         Me.Text1 = New GrapeCity.ActiveReports.SectionReportModel.Label
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-        Me.DsBulkRFQ1 = New NorreLio.ObberenEnterprise.dsBulkRFQ
+        Me.DsBulkRFQ1 = New NorreLio.PalladiumEnterprise.dsBulkRFQ
         Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader
         Me.txtOutstandingOrApproved = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.GroupFooter1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter

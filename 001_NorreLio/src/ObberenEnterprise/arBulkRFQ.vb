@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arBulkRFQ
 
     Private Sub arBulkRFQ_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart

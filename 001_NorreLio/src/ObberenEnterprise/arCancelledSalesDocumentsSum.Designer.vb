@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCancelledSalesDocumentsSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -50,7 +50,7 @@ Private Sub InitializeComponent()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofRemain2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsClosedSOSum1 = New NorreLio.ObberenEnterprise.dsClosedSOSum()
+        Me.DsClosedSOSum1 = New NorreLio.PalladiumEnterprise.dsClosedSOSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -589,7 +589,7 @@ Private Sub InitializeComponent()
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents SumofTotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofRemain2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsClosedSOSum1 As NorreLio.ObberenEnterprise.dsClosedSOSum
+    Friend WithEvents DsClosedSOSum1 As NorreLio.PalladiumEnterprise.dsClosedSOSum
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

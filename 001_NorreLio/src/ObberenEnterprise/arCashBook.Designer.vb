@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCashBook
 
@@ -17,7 +17,7 @@ Partial Public Class arCashBook
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arCashBook))
-        Me.DsCashBook1 = New NorreLio.ObberenEnterprise.dsCashBook
+        Me.DsCashBook1 = New NorreLio.PalladiumEnterprise.dsCashBook
         Me.Section3 = New GrapeCity.ActiveReports.SectionReportModel.Detail
         Me.Date1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.Comment1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -665,7 +665,7 @@ Partial Public Class arCashBook
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
 
     End Sub
-    Friend WithEvents DsCashBook1 As NorreLio.ObberenEnterprise.dsCashBook
+    Friend WithEvents DsCashBook1 As NorreLio.PalladiumEnterprise.dsCashBook
     Private WithEvents Section3 As GrapeCity.ActiveReports.SectionReportModel.Detail
     Private WithEvents Date1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Comment1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCashUp
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -35,7 +35,7 @@ Partial Public Class arCashUp
     Private WithEvents GroupNameDocument1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents SumofTotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsCashUp1 As NorreLio.ObberenEnterprise.dsCashUp
+    Friend WithEvents DsCashUp1 As NorreLio.PalladiumEnterprise.dsCashUp
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
@@ -101,7 +101,7 @@ Partial Public Class arCashUp
         Me.GroupNameDocument1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCashUp1 = New NorreLio.ObberenEnterprise.dsCashUp()
+        Me.DsCashUp1 = New NorreLio.PalladiumEnterprise.dsCashUp()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

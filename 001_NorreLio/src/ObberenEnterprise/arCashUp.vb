@@ -1,5 +1,5 @@
 Imports GrapeCity.ActiveReports.SectionReportModel
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCashUp
 
     Private Sub Section4_ReportFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Section4_ReportFooterSection2.Format

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCenterAllocDT
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -41,7 +41,7 @@ Partial Public Class arCenterAllocDT
         Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNameAccount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsCenterAlloc1 = New NorreLio.ObberenEnterprise.dsCenterAlloc()
+        Me.DsCenterAlloc1 = New NorreLio.PalladiumEnterprise.dsCenterAlloc()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

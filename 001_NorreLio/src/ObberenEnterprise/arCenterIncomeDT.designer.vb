@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arCenterIncomeDT
     Inherits GrapeCity.ActiveReports.SectionReport
 
@@ -37,7 +37,7 @@ Partial Public Class arCenterIncomeDT
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsCenterIncome1 As NorreLio.ObberenEnterprise.dsCenterIncome
+    Friend WithEvents DsCenterIncome1 As NorreLio.PalladiumEnterprise.dsCenterIncome
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
@@ -89,7 +89,7 @@ Partial Public Class arCenterIncomeDT
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsCenterIncome1 = New NorreLio.ObberenEnterprise.dsCenterIncome()
+        Me.DsCenterIncome1 = New NorreLio.PalladiumEnterprise.dsCenterIncome()
         CType(Me.Date1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Source1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Comment1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCenterIncomeSum
 
     Dim Revenue As Decimal = 0

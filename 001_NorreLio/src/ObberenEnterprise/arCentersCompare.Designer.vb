@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCentersCompare
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -43,7 +43,7 @@ Partial Public Class arCentersCompare
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofAmount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofBudget1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCentersCompare1 = New NorreLio.ObberenEnterprise.dsCentersCompare()
+        Me.DsCentersCompare1 = New NorreLio.PalladiumEnterprise.dsCentersCompare()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -576,7 +576,7 @@ Partial Public Class arCentersCompare
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents SumofAmount1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofBudget1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsCentersCompare1 As NorreLio.ObberenEnterprise.dsCentersCompare
+    Friend WithEvents DsCentersCompare1 As NorreLio.PalladiumEnterprise.dsCentersCompare
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arClosedSOSum
   Inherits GrapeCity.ActiveReports.SectionReport
@@ -45,7 +45,7 @@ Partial Public Class arClosedSOSum
     Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
     Me.SumofTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
     Me.SumofRemain2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-    Me.DsClosedSOSum1 = New NorreLio.ObberenEnterprise.dsClosedSOSum()
+    Me.DsClosedSOSum1 = New NorreLio.PalladiumEnterprise.dsClosedSOSum()
     Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arClosedSOSum
 
   Public Sub New()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Layout lives in InitializeComponent, which the designer rewrites. Sections print in the order
 ''' they are added there.
@@ -84,7 +84,7 @@ Public Class arCoHist
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.CountofUser1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Text8 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsCoHist1 = New NorreLio.ObberenEnterprise.dsCoHist()
+        Me.DsCoHist1 = New NorreLio.PalladiumEnterprise.dsCoHist()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

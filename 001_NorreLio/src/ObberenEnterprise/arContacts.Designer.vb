@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arContacts
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -33,7 +33,7 @@ Partial Public Class arContacts
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNamestrCustVendName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsContacts1 = New NorreLio.ObberenEnterprise.dsContacts()
+        Me.DsContacts1 = New NorreLio.PalladiumEnterprise.dsContacts()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.PrintPicture = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -350,7 +350,7 @@ Partial Public Class arContacts
     Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupNamestrCustVendName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsContacts1 As NorreLio.ObberenEnterprise.dsContacts
+    Friend WithEvents DsContacts1 As NorreLio.PalladiumEnterprise.dsContacts
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents CoName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arContractIncome
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -67,7 +67,7 @@ Partial Public Class arContractIncome
         Me.GroupHeaderSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsBudgetIncome1 = New NorreLio.ObberenEnterprise.dsBudgetIncome()
+        Me.DsBudgetIncome1 = New NorreLio.PalladiumEnterprise.dsBudgetIncome()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document
 Imports GrapeCity.ActiveReports.Export.Excel
 Imports GrapeCity.ActiveReports.Extensibility.Rendering
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arContractIncome
 
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustAgedCS
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -156,7 +156,7 @@ Partial Public Class arCustAgedCS
         Me.CountofAmountTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.DocNumber2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Label7 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsCustAgedCS1 = New NorreLio.ObberenEnterprise.dsCustAgedCS()
+        Me.DsCustAgedCS1 = New NorreLio.PalladiumEnterprise.dsCustAgedCS()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

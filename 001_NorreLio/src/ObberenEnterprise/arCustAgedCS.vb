@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document
 Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustAgedCS
 
     Private Sub arCustAgedCS_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart

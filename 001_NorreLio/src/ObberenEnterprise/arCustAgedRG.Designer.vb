@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arCustAgedRG
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -88,7 +88,7 @@ Partial Class arCustAgedRG
         Me.Text5 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.DocNumber1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount15 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustAgedRG1 = New NorreLio.ObberenEnterprise.dsCustAgedRG()
+        Me.DsCustAgedRG1 = New NorreLio.PalladiumEnterprise.dsCustAgedRG()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

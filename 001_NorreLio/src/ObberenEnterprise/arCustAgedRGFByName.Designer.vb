@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustAgedRGFByName
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -86,7 +86,7 @@ Partial Public Class arCustAgedRGFByName
         Me.Text5 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.DocNumber1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount15 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustAgedRGF1 = New NorreLio.ObberenEnterprise.dsCustAgedRGF()
+        Me.DsCustAgedRGF1 = New NorreLio.PalladiumEnterprise.dsCustAgedRGF()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -1373,7 +1373,7 @@ Partial Public Class arCustAgedRGFByName
     Private WithEvents CountofAmount11 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Text5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents DocNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsCustAgedRGF1 As NorreLio.ObberenEnterprise.dsCustAgedRGF
+    Friend WithEvents DsCustAgedRGF1 As NorreLio.PalladiumEnterprise.dsCustAgedRGF
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents AsAt As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Period2 As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustAgedRGFByName
 
     ''' <summary>

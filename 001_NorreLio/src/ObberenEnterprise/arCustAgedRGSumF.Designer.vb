@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arCustAgedRGSumF
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -65,7 +65,7 @@ Partial Class arCustAgedRGSumF
         Me.SumofAmount21 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount31 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount41 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustAgedRGSumF1 = New NorreLio.ObberenEnterprise.dsCustAgedRGSumF()
+        Me.DsCustAgedRGSumF1 = New NorreLio.PalladiumEnterprise.dsCustAgedRGSumF()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -919,7 +919,7 @@ Partial Class arCustAgedRGSumF
     Private WithEvents SumofAmount21 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofAmount31 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofAmount41 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsCustAgedRGSumF1 As NorreLio.ObberenEnterprise.dsCustAgedRGSumF
+    Friend WithEvents DsCustAgedRGSumF1 As NorreLio.PalladiumEnterprise.dsCustAgedRGSumF
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents AsAt As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Period2 As GrapeCity.ActiveReports.SectionReportModel.Parameter

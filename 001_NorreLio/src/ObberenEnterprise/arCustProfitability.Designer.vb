@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustProfitability
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -40,7 +40,7 @@ Partial Public Class arCustProfitability
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsCustProfitability1 = New NorreLio.ObberenEnterprise.dsCustProfitability()
+        Me.DsCustProfitability1 = New NorreLio.PalladiumEnterprise.dsCustProfitability()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -578,7 +578,7 @@ Partial Public Class arCustProfitability
     Private WithEvents Text8 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsCustProfitability1 As NorreLio.ObberenEnterprise.dsCustProfitability
+    Friend WithEvents DsCustProfitability1 As NorreLio.PalladiumEnterprise.dsCustProfitability
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

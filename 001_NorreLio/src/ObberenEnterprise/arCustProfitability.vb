@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustProfitability
 
     Private Sub Section4_Format(ByVal sender As Object, ByVal e As EventArgs) Handles Section4.Format

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustSalesSummary
    Inherits GrapeCity.ActiveReports.SectionReport
@@ -41,7 +41,7 @@ Partial Public Class arCustSalesSummary
         Me.GroupNameName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofTotalCost1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustSalesSummary1 = New NorreLio.ObberenEnterprise.dsCustSalesSummary()
+        Me.DsCustSalesSummary1 = New NorreLio.PalladiumEnterprise.dsCustSalesSummary()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

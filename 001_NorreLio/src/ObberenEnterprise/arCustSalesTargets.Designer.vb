@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustSalesTargets
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -43,7 +43,7 @@ Partial Public Class arCustSalesTargets
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsCustSalesTargets1 = New NorreLio.ObberenEnterprise.dsCustSalesTargets()
+        Me.DsCustSalesTargets1 = New NorreLio.PalladiumEnterprise.dsCustSalesTargets()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -580,7 +580,7 @@ Partial Public Class arCustSalesTargets
     Private WithEvents Text11 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsCustSalesTargets1 As NorreLio.ObberenEnterprise.dsCustSalesTargets
+    Friend WithEvents DsCustSalesTargets1 As NorreLio.PalladiumEnterprise.dsCustSalesTargets
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustStatOrders
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -53,7 +53,7 @@ Partial Public Class arCustStatOrders
         Me.VDate = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.OrderDoc = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooter2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsPendingSO1 = New NorreLio.ObberenEnterprise.dsPendingSO()
+        Me.DsPendingSO1 = New NorreLio.PalladiumEnterprise.dsPendingSO()
         CType(Me.txtstrPartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtstrPartDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.OnHand, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -603,6 +603,6 @@ Partial Public Class arCustStatOrders
     Private WithEvents GroupFooter2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents TextBox12 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsPendingSO1 As NorreLio.ObberenEnterprise.dsPendingSO
+    Friend WithEvents DsPendingSO1 As NorreLio.PalladiumEnterprise.dsPendingSO
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Imports Obberen
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arCustStatOrders
 
     Public Sub New()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustomerAccrualByItem
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -39,7 +39,7 @@ Partial Public Class arCustomerAccrualByItem
         Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text16 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsCustomerAccrual1 = New NorreLio.ObberenEnterprise.dsCustomerAccrual()
+        Me.DsCustomerAccrual1 = New NorreLio.PalladiumEnterprise.dsCustomerAccrual()
         Me.ReportHeader1 = New GrapeCity.ActiveReports.SectionReportModel.ReportHeader()
         Me.ReportFooter1 = New GrapeCity.ActiveReports.SectionReportModel.ReportFooter()
         Me.Label2 = New GrapeCity.ActiveReports.SectionReportModel.Label()

@@ -4,7 +4,7 @@ Imports System.Math
 Imports System.IO.Packaging
 Imports System.Security.Cryptography
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustomerAccrualByItem
 
     Private Sub arCustomerAccrualByItem_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

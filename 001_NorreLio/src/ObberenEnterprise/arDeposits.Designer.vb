@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arDeposits
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -22,7 +22,7 @@ Partial Public Class arDeposits
     Private WithEvents GroupNameType1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents SumofAmount1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsDeposits1 As NorreLio.ObberenEnterprise.dsDeposits
+    Friend WithEvents DsDeposits1 As NorreLio.PalladiumEnterprise.dsDeposits
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DocDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DocNumber As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -71,7 +71,7 @@ Partial Public Class arDeposits
         Me.GroupNameType1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofAmount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsDeposits1 = New NorreLio.ObberenEnterprise.dsDeposits()
+        Me.DsDeposits1 = New NorreLio.PalladiumEnterprise.dsDeposits()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DocDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DocNumber = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

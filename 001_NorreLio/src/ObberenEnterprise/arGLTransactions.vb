@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arGLTransactions
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 '<summary>
 'Summary description for arGeneral.
 '</summary>
@@ -81,7 +81,7 @@ Partial Public Class arGeneral
 		Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter
 		Me.SumofDebits1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
 		Me.SumofCredits1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
-		Me.DsGeneral1 = New NorreLio.ObberenEnterprise.dsGeneral
+		Me.DsGeneral1 = New NorreLio.PalladiumEnterprise.dsGeneral
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
 		Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
 		Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arGeneral
 
 	Public IsHyperLinkEnabled As Object = True

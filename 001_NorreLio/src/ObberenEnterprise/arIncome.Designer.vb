@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arIncome
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Partial Class arIncome
         Me.TotalCostOfSales = New GrapeCity.ActiveReports.Data.Field
         Me.TotalInterest = New GrapeCity.ActiveReports.Data.Field
         Me.TotalTax = New GrapeCity.ActiveReports.Data.Field
-        Me.DsBalSheet1 = New NorreLio.ObberenEnterprise.dsBalSheet
+        Me.DsBalSheet1 = New NorreLio.PalladiumEnterprise.dsBalSheet
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.Currency = New GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -626,7 +626,7 @@ Partial Class arIncome
     Friend WithEvents Field3 As GrapeCity.ActiveReports.Data.Field
     Friend WithEvents TotalTax As GrapeCity.ActiveReports.Data.Field
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsBalSheet1 As NorreLio.ObberenEnterprise.dsBalSheet
+    Friend WithEvents DsBalSheet1 As NorreLio.PalladiumEnterprise.dsBalSheet
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Currency As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arIncomeComp
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arIncomeComp
         Me.GroupHeaderSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsIncomeComp1 = New NorreLio.ObberenEnterprise.dsIncomeComp()
+        Me.DsIncomeComp1 = New NorreLio.PalladiumEnterprise.dsIncomeComp()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -856,7 +856,7 @@ Partial Public Class arIncomeComp
     Private WithEvents GroupHeaderSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents AccountClass1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsIncomeComp1 As NorreLio.ObberenEnterprise.dsIncomeComp
+    Friend WithEvents DsIncomeComp1 As NorreLio.PalladiumEnterprise.dsIncomeComp
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

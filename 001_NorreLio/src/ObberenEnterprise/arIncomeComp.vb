@@ -1,5 +1,5 @@
 Option Explicit On
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arIncomeComp
 
     Public Sub New()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arIncomeGP
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -36,7 +36,7 @@ Partial Public Class arIncomeGP
         Me.GroupHeaderSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsBalSheet1 = New NorreLio.ObberenEnterprise.dsBalSheet()
+        Me.DsBalSheet1 = New NorreLio.PalladiumEnterprise.dsBalSheet()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

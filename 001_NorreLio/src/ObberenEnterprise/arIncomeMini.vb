@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document
 Imports GrapeCity.ActiveReports.Document.Section
 Imports System.Drawing.Printing
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arIncomeMini
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format

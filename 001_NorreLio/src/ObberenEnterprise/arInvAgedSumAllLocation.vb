@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Landscape A4 summary over the tblInvAged table of dsInvAgedSum. The hidden report header
 ''' Section1 is the summary group for the grand totals in the report footer. Those totals cover the
@@ -62,7 +62,7 @@ Public Class arInvAgedSumAllLocation
 		Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
 		Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
 		Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-		Me.DsInvAgedSum1 = New NorreLio.ObberenEnterprise.dsInvAgedSum()
+		Me.DsInvAgedSum1 = New NorreLio.PalladiumEnterprise.dsInvAgedSum()
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.Period2Name = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.Period3Name = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvGoodsInTransit
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arInvGoodsInTransit
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvGoodsInTransit1 = New NorreLio.ObberenEnterprise.dsInvGoodsInTransit()
+        Me.DsInvGoodsInTransit1 = New NorreLio.PalladiumEnterprise.dsInvGoodsInTransit()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtShippingStore, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TotalQuantity1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -559,7 +559,7 @@ Partial Public Class arInvGoodsInTransit
     Private WithEvents RequiredDate1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Date1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsInvGoodsInTransit1 As NorreLio.ObberenEnterprise.dsInvGoodsInTransit
+    Friend WithEvents DsInvGoodsInTransit1 As NorreLio.PalladiumEnterprise.dsInvGoodsInTransit
     Private WithEvents TotalQuantity1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TotalAmount1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

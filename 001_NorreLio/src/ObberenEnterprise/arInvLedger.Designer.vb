@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvLedger
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -56,7 +56,7 @@ Partial Public Class arInvLedger
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvLedger1 = New NorreLio.ObberenEnterprise.dsInvLedger()
+        Me.DsInvLedger1 = New NorreLio.PalladiumEnterprise.dsInvLedger()
         CType(Me.Date1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Source1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Journal1, System.ComponentModel.ISupportInitialize).BeginInit()

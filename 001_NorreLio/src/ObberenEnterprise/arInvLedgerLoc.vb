@@ -1,5 +1,5 @@
 Imports GrapeCity.ActiveReports
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvLedgerLoc
     Private Sub arInvLedgerLoc_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart
         ' Only a setting of exactly 2 shows cents; any other setting, such as 3, prints whole

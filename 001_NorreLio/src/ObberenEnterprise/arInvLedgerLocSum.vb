@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Landscape A4 summary bound to tblInvLedger of DsInvLedgerSum1. Detail rows are grouped on the
 ''' Grouping field, so rows should arrive sorted by it, or a group heading will print more than
@@ -62,7 +62,7 @@ Public Class arInvLedgerLocSum
       Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
       Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
       Me.Location = New GrapeCity.ActiveReports.SectionReportModel.Parameter
-      Me.DsInvLedgerSum1 = New NorreLio.ObberenEnterprise.dsInvLedgerSum
+      Me.DsInvLedgerSum1 = New NorreLio.PalladiumEnterprise.dsInvLedgerSum
       CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
       CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
       CType(Me.OpenQty1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -606,7 +606,7 @@ Public Class arInvLedgerLocSum
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents Location As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsInvLedgerSum1 As NorreLio.ObberenEnterprise.dsInvLedgerSum
+    Friend WithEvents DsInvLedgerSum1 As NorreLio.PalladiumEnterprise.dsInvLedgerSum
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvNeg
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -27,7 +27,7 @@ Partial Public Class arInvNeg
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsInvNeg1 As NorreLio.ObberenEnterprise.dsInvNeg
+    Friend WithEvents DsInvNeg1 As NorreLio.PalladiumEnterprise.dsInvNeg
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
@@ -70,7 +70,7 @@ Partial Public Class arInvNeg
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvNeg1 = New NorreLio.ObberenEnterprise.dsInvNeg()
+        Me.DsInvNeg1 = New NorreLio.PalladiumEnterprise.dsInvNeg()
         CType(Me.Part1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.QtyIn1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ValueIn1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Printing
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Summary description for arInvPricing.
 ''' </summary>

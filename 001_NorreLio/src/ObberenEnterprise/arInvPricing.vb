@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arInvPricing
     Private Sub Section2_Format(sender As Object, e As EventArgs) Handles Section2.Format
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvProductionSchedule
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -76,7 +76,7 @@ Partial Public Class arInvProductionSchedule
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvProductionSchedule1 = New NorreLio.ObberenEnterprise.dsInvProductionSchedule()
+        Me.DsInvProductionSchedule1 = New NorreLio.PalladiumEnterprise.dsInvProductionSchedule()
         CType(Me.strCompPartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.strCompDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.strCompLocName1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvQtyMRPSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -61,7 +61,7 @@ Partial Public Class arInvQtyMRPSum
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvQtyMRP1 = New NorreLio.ObberenEnterprise.dsInvQtyMRP()
+        Me.DsInvQtyMRP1 = New NorreLio.PalladiumEnterprise.dsInvQtyMRP()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ToOrder1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.OnSO1, System.ComponentModel.ISupportInitialize).BeginInit()

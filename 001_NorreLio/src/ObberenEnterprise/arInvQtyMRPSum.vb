@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Detail report over tblComponents, grouped by the Grouping field; all number cleanup happens per
 ''' row in Section3_Format.

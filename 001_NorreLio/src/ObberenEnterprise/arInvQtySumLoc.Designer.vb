@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvQtySumLoc
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -64,7 +64,7 @@ Partial Public Class arInvQtySumLoc
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportPara = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvQtySum1 = New NorreLio.ObberenEnterprise.dsInvQtySum()
+        Me.DsInvQtySum1 = New NorreLio.PalladiumEnterprise.dsInvQtySum()
         CType(Me.TotalOnHand1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.OnOrder1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.OnSO1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -636,7 +636,7 @@ Partial Public Class arInvQtySumLoc
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportPara As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsInvQtySum1 As NorreLio.ObberenEnterprise.dsInvQtySum
+    Friend WithEvents DsInvQtySum1 As NorreLio.PalladiumEnterprise.dsInvQtySum
     Private WithEvents Manufacture1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox8 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents EconomicOrderQty1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

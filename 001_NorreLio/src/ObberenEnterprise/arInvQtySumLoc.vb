@@ -5,7 +5,7 @@ Imports GrapeCity.ActiveReports.SectionReportModel
 Imports System.Data.SqlClient
 Imports GrapeCity.ActiveReports.Chart
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Landscape report of stock quantities per item, grouped by location. The detail values are
 ''' rounded in code rather than passed straight from the data set.

@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Extensibility.Rendering.Components.Xls
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvSalesSummary
 
     Private Sub arInvSalesSummary_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvSegMovement
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -29,7 +29,7 @@ Partial Public Class arInvSegMovement
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsInvSegMovement1 As NorreLio.ObberenEnterprise.dsInvSegMovement
+    Friend WithEvents DsInvSegMovement1 As NorreLio.PalladiumEnterprise.dsInvSegMovement
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label
@@ -72,7 +72,7 @@ Partial Public Class arInvSegMovement
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvSegMovement1 = New NorreLio.ObberenEnterprise.dsInvSegMovement()
+        Me.DsInvSegMovement1 = New NorreLio.PalladiumEnterprise.dsInvSegMovement()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.decGRNQty1, System.ComponentModel.ISupportInitialize).BeginInit()

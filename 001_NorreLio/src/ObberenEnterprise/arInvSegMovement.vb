@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvSegMovement
 
     Private Sub Section3_Format(sender As Object, e As EventArgs) Handles Section3.Format

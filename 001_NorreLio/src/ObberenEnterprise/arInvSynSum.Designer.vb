@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvSynSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -57,7 +57,7 @@ Partial Public Class arInvSynSum
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportPara = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvSynSum1 = New NorreLio.ObberenEnterprise.dsInvSynSum()
+        Me.DsInvSynSum1 = New NorreLio.PalladiumEnterprise.dsInvSynSum()
         Me.ShowSerialLot = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.Available1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Allocated1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -709,7 +709,7 @@ Partial Public Class arInvSynSum
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsInvSynSum1 As NorreLio.ObberenEnterprise.dsInvSynSum
+    Friend WithEvents DsInvSynSum1 As NorreLio.PalladiumEnterprise.dsInvSynSum
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label

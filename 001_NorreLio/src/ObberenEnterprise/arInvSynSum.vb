@@ -1,6 +1,6 @@
 Imports NorreLio.ObberenEnterprise
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Stock summary report grouped by Grouping, then by LocName, with one subtotal per location and a
 ''' grand total of Value at the end.

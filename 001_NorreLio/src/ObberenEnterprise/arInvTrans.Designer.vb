@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document
 Imports GrapeCity.ActiveReports.Controls
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvTrans
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -87,7 +87,7 @@ Partial Public Class arInvTrans
         Me.SumofQtyOut1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.SumofValueIn1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.SumofValueOut1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
-        Me.DsInvTrans1 = New NorreLio.ObberenEnterprise.dsInvTrans
+        Me.DsInvTrans1 = New NorreLio.PalladiumEnterprise.dsInvTrans
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,5 +1,5 @@
 Imports GrapeCity.ActiveReports.SectionReportModel
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arInvTrans
     Public Sub New()
         InitializeComponent()

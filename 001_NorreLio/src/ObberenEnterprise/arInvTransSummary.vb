@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvTransSummary
 
     Private Sub Section3_Format(sender As Object, e As EventArgs) Handles Section3.Format

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvoiceGPSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -44,7 +44,7 @@ Partial Public Class arInvoiceGPSum
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text7 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsInvoiceGPSum1 = New NorreLio.ObberenEnterprise.dsInvoiceGPSum()
+        Me.DsInvoiceGPSum1 = New NorreLio.PalladiumEnterprise.dsInvoiceGPSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -569,7 +569,7 @@ Partial Public Class arInvoiceGPSum
     Private WithEvents Text10 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text7 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsInvoiceGPSum1 As NorreLio.ObberenEnterprise.dsInvoiceGPSum
+    Friend WithEvents DsInvoiceGPSum1 As NorreLio.PalladiumEnterprise.dsInvoiceGPSum
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

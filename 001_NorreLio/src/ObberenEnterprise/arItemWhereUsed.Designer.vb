@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arItemWhereUsed
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -14,7 +14,7 @@ Partial Public Class arItemWhereUsed
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arItemWhereUsed))
-        Me.DsItemWhereUsed1 = New NorreLio.ObberenEnterprise.dsItemWhereUsed()
+        Me.DsItemWhereUsed1 = New NorreLio.PalladiumEnterprise.dsItemWhereUsed()
         Me.Section3 = New GrapeCity.ActiveReports.SectionReportModel.Detail()
         Me.strUsedInNumber1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.strUsedInDesc1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
@@ -401,7 +401,7 @@ Partial Public Class arItemWhereUsed
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
 
     End Sub
-    Friend WithEvents DsItemWhereUsed1 As NorreLio.ObberenEnterprise.dsItemWhereUsed
+    Friend WithEvents DsItemWhereUsed1 As NorreLio.PalladiumEnterprise.dsItemWhereUsed
     Private WithEvents Section3 As GrapeCity.ActiveReports.SectionReportModel.Detail
     Private WithEvents strUsedInNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents strUsedInDesc1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

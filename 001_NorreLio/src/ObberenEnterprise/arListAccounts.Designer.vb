@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Summary description for arListAccounts.
 '''</summary>
@@ -52,7 +52,7 @@ Partial Public Class arListAccounts
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNameintAccType3 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsListAccounts1 = New NorreLio.ObberenEnterprise.dsListAccounts()
+        Me.DsListAccounts1 = New NorreLio.PalladiumEnterprise.dsListAccounts()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.intGLNumber1,System.ComponentModel.ISupportInitialize).BeginInit
@@ -458,7 +458,7 @@ End Sub
     Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupNameintAccType3 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsListAccounts1 As NorreLio.ObberenEnterprise.dsListAccounts
+    Friend WithEvents DsListAccounts1 As NorreLio.PalladiumEnterprise.dsListAccounts
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo

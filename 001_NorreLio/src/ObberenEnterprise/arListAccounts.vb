@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Both Format handlers replace bound values with display text, so raw codes and flags never reach
 ''' the page.

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 '''Summary description for arListAcctSets.
 ''' </summary>
@@ -45,7 +45,7 @@ Partial Class arListAcctSets
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text3 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsListAcctSets1 = New NorreLio.ObberenEnterprise.dsListAcctSets()
+        Me.DsListAcctSets1 = New NorreLio.PalladiumEnterprise.dsListAcctSets()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.AccountSet1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -5,7 +5,7 @@ Imports Obberen.DAL
 Imports Obberen.BUSINESSSERVICE
 Imports VBReport = GrapeCity.ActiveReports.SectionReport
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 '''Summary description for arListAcctSets.
 ''' </summary>

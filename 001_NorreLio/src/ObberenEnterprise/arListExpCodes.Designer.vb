@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arListExpCodes
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -33,7 +33,7 @@ Partial Public Class arListExpCodes
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsListExpCodes1 = New NorreLio.ObberenEnterprise.dsListExpCodes()
+        Me.DsListExpCodes1 = New NorreLio.PalladiumEnterprise.dsListExpCodes()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.AcctDesc1, System.ComponentModel.ISupportInitialize).BeginInit()

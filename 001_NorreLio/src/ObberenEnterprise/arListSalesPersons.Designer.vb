@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 '''Summary description for arListSalesPersons.
 ''' </summary>
@@ -80,7 +80,7 @@ Partial Public Class arListSalesPersons
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text8 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsListSalesPersons1 = New NorreLio.ObberenEnterprise.dsListSalesPersons()
+        Me.DsListSalesPersons1 = New NorreLio.PalladiumEnterprise.dsListSalesPersons()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.strSalesName1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Layout, data binding and the CoName and ReportFooter parameters are all set in
 ''' InitializeComponent.

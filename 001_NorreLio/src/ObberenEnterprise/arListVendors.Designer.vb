@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arListVendors
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arListVendors
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader
         Me.GroupNamebitInventoryVendor1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-        Me.DsListVendors1 = New NorreLio.ObberenEnterprise.dsListVendors
+        Me.DsListVendors1 = New NorreLio.PalladiumEnterprise.dsListVendors
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter

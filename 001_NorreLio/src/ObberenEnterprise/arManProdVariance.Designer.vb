@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arManProdVariance
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -53,7 +53,7 @@ Partial Public Class arManProdVariance
 		Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
 		Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
 		Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-		Me.DsManProdVariance1 = New NorreLio.ObberenEnterprise.dsManProdVariance()
+		Me.DsManProdVariance1 = New NorreLio.PalladiumEnterprise.dsManProdVariance()
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arManProdVariance
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Report grouped by job (strJBDocID), then by cost type (intType) within each job. Group breaks
 ''' happen on value changes, so rows must arrive sorted by job and then by type, or a job or type

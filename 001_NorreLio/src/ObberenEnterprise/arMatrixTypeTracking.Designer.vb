@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Summary description for arMatrixTypeTracking.
 ''' </summary>
@@ -31,7 +31,7 @@ Partial Class arMatrixTypeTracking
     Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents Text10 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsMatrixTypeTracking1 As NorreLio.ObberenEnterprise.dsMatrixTypeTracking
+    Friend WithEvents DsMatrixTypeTracking1 As NorreLio.PalladiumEnterprise.dsMatrixTypeTracking
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -93,7 +93,7 @@ Partial Class arMatrixTypeTracking
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.Text10 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsMatrixTypeTracking1 = New NorreLio.ObberenEnterprise.dsMatrixTypeTracking()
+        Me.DsMatrixTypeTracking1 = New NorreLio.PalladiumEnterprise.dsMatrixTypeTracking()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arOpenQU
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arOpenQU
         Me.GroupNamestrCustName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.Subtotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsOpenQU1 = New NorreLio.ObberenEnterprise.dsOpenQU()
+        Me.DsOpenQU1 = New NorreLio.PalladiumEnterprise.dsOpenQU()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.RptOptions = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.RptSalesReps = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -619,7 +619,7 @@ Partial Public Class arOpenQU
     Private WithEvents GroupNamestrCustName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents Subtotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsOpenQU1 As NorreLio.ObberenEnterprise.dsOpenQU
+    Friend WithEvents DsOpenQU1 As NorreLio.PalladiumEnterprise.dsOpenQU
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPOSClosing
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -95,7 +95,7 @@ Partial Public Class arPOSClosing
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsPOSClosingN1 = New NorreLio.ObberenEnterprise.dsPOSClosingN()
+        Me.DsPOSClosingN1 = New NorreLio.PalladiumEnterprise.dsPOSClosingN()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.strDrawerName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

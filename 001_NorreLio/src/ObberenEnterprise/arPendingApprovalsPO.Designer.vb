@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingApprovalsPO
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arPendingApprovalsPO
 		Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
 		Me.GroupFooter1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-		Me.DsPendingApprovalsPurchaseOrders1 = New NorreLio.ObberenEnterprise.dsPendingApprovalsPurchaseOrders()
+		Me.DsPendingApprovalsPurchaseOrders1 = New NorreLio.PalladiumEnterprise.dsPendingApprovalsPurchaseOrders()
 		CType(Me.txtApprover1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.txtApprovalStatus1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.txtApprovedDate1, System.ComponentModel.ISupportInitialize).BeginInit()

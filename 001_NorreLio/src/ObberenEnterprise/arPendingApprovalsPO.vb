@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPendingApprovalsPO
     Dim SubTotal As Decimal = 0
     Dim GrandTotal As Decimal = 0

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingPO
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -46,7 +46,7 @@ Partial Public Class arPendingPO
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.TotalGr11 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofRemain1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsPendingPO1 = New NorreLio.ObberenEnterprise.dsPendingPO()
+        Me.DsPendingPO1 = New NorreLio.PalladiumEnterprise.dsPendingPO()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -657,7 +657,7 @@ Partial Public Class arPendingPO
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsPendingPO1 As NorreLio.ObberenEnterprise.dsPendingPO
+    Friend WithEvents DsPendingPO1 As NorreLio.PalladiumEnterprise.dsPendingPO
     Private WithEvents ReportInfo3 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,6 +1,6 @@
 Imports System.Math
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPendingPO
     ''' <summary>
     ''' TotalGR sums order totals for the current supplier; GrandTotal sums them across the whole

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingPQ
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -43,7 +43,7 @@ Partial Public Class arPendingPQ
         Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
         Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
         Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
-        Friend WithEvents DsPendingPQ1 As NorreLio.ObberenEnterprise.dsPendingPQ
+        Friend WithEvents DsPendingPQ1 As NorreLio.PalladiumEnterprise.dsPendingPQ
         Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
         Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
         Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -91,7 +91,7 @@ Partial Public Class arPendingPQ
 			Me.Required1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
 			Me.Total1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
 			Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-			Me.DsPendingPQ1 = New NorreLio.ObberenEnterprise.dsPendingPQ()
+			Me.DsPendingPQ1 = New NorreLio.PalladiumEnterprise.dsPendingPQ()
 			Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 			Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 			Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingPQSummary
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -76,7 +76,7 @@ Partial Public Class arPendingPQSummary
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofTotal2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsPendingPQSummary1 = New NorreLio.ObberenEnterprise.dsPendingPQSummary()
+        Me.DsPendingPQSummary1 = New NorreLio.PalladiumEnterprise.dsPendingPQSummary()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

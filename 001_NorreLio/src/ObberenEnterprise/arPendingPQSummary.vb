@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPendingPQSummary
 
     Private Sub arPendingPQSummary_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingPayApproval
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arPendingPayApproval
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.PendingApproval1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Text2 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsPendingPaymentApproval1 = New NorreLio.ObberenEnterprise.dsPendingPaymentApproval()
+        Me.DsPendingPaymentApproval1 = New NorreLio.PalladiumEnterprise.dsPendingPaymentApproval()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -514,7 +514,7 @@ Partial Public Class arPendingPayApproval
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label7 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsPendingPaymentApproval1 As NorreLio.ObberenEnterprise.dsPendingPaymentApproval
+    Friend WithEvents DsPendingPaymentApproval1 As NorreLio.PalladiumEnterprise.dsPendingPaymentApproval
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter

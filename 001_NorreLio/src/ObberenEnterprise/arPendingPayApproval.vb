@@ -4,7 +4,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPendingPayApproval
 
 

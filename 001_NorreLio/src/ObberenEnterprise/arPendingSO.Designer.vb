@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingSO
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -50,7 +50,7 @@ Partial Public Class arPendingSO
         Me.Required2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Total2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsPendingSO1 = New NorreLio.ObberenEnterprise.dsPendingSO()
+        Me.DsPendingSO1 = New NorreLio.PalladiumEnterprise.dsPendingSO()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -617,7 +617,7 @@ Partial Public Class arPendingSO
     Private WithEvents Required2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Total2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsPendingSO1 As NorreLio.ObberenEnterprise.dsPendingSO
+    Friend WithEvents DsPendingSO1 As NorreLio.PalladiumEnterprise.dsPendingSO
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPendingSO
 
     Dim decTotalGroup As Decimal 'declare a variable to use when summing the TotalPrice within the Group Header

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPendingSOSummary
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -55,7 +55,7 @@ Partial Public Class arPendingSOSummary
         Me.TextBox1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox3 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsPendingSOSummary1 = New NorreLio.ObberenEnterprise.dsPendingSOSummary()
+        Me.DsPendingSOSummary1 = New NorreLio.PalladiumEnterprise.dsPendingSOSummary()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -641,7 +641,7 @@ Partial Public Class arPendingSOSummary
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents SumofTotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofRemain2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsPendingSOSummary1 As NorreLio.ObberenEnterprise.dsPendingSOSummary
+    Friend WithEvents DsPendingSOSummary1 As NorreLio.PalladiumEnterprise.dsPendingSOSummary
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 '''Active report arPersonsPerfGSum.
 '''</summary>
@@ -57,7 +57,7 @@ Partial Public Class arPersonsPerfGSum
         Me.SumofCOGS2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Text9 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.SumMarginCat1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsPersonsPerfGSum1 = New NorreLio.ObberenEnterprise.dsPersonsPerfGSum()
+        Me.DsPersonsPerfGSum1 = New NorreLio.PalladiumEnterprise.dsPersonsPerfGSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -637,7 +637,7 @@ Partial Public Class arPersonsPerfGSum
     Private WithEvents SumofCOGS2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Text9 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents SumMarginCat1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsPersonsPerfGSum1 As NorreLio.ObberenEnterprise.dsPersonsPerfGSum
+    Friend WithEvents DsPersonsPerfGSum1 As NorreLio.PalladiumEnterprise.dsPersonsPerfGSum
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter

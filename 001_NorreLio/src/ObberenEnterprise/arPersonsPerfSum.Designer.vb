@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPersonsPerfSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -34,7 +34,7 @@ Partial Public Class arPersonsPerfSum
     Private WithEvents Text10 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text7 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsPersonsPerfSum1 As NorreLio.ObberenEnterprise.dsPersonsPerfSum
+    Friend WithEvents DsPersonsPerfSum1 As NorreLio.PalladiumEnterprise.dsPersonsPerfSum
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents EndDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -82,7 +82,7 @@ Partial Public Class arPersonsPerfSum
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text7 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsPersonsPerfSum1 = New NorreLio.ObberenEnterprise.dsPersonsPerfSum()
+        Me.DsPersonsPerfSum1 = New NorreLio.PalladiumEnterprise.dsPersonsPerfSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

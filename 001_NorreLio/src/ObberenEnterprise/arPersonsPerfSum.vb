@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 Imports System.Drawing.Printing
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPersonsPerfSum
 
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPrjClaimStatementsSummary
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -92,7 +92,7 @@ Partial Public Class arPrjClaimStatementsSummary
         Me.CoCK = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.CoVAT = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter
-        Me.DsPrjClaimStatementsSum1 = New NorreLio.ObberenEnterprise.dsPrjClaimStatementsSum
+        Me.DsPrjClaimStatementsSum1 = New NorreLio.PalladiumEnterprise.dsPrjClaimStatementsSum
         Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader
         Me.txtProject1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.GroupFooter1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter
@@ -1034,7 +1034,7 @@ Partial Public Class arPrjClaimStatementsSummary
     Private WithEvents TextBox17 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
     Friend WithEvents Footer As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsPrjClaimStatementsSum1 As NorreLio.ObberenEnterprise.dsPrjClaimStatementsSum
+    Friend WithEvents DsPrjClaimStatementsSum1 As NorreLio.PalladiumEnterprise.dsPrjClaimStatementsSum
     Private WithEvents TextBox18 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtProject1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupHeader1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader

@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports
 Imports NorreLio.ObberenEnterprise
 Imports System.Windows.Forms
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPrjClaimStatementsSummary
     Inherits GrapeCity.ActiveReports.SectionReport
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Public Class arProjActVSBudgetProfit
 	Inherits GrapeCity.ActiveReports.SectionReport
 
@@ -49,7 +49,7 @@ Namespace NorreLio.ObberenEnterprise
         Me.SumCostValue = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumBudgetRev = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumBedgetCost = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsProjActualVSBudget1 = New NorreLio.ObberenEnterprise.dsProjActualVSBudget()
+        Me.DsProjActualVSBudget1 = New NorreLio.PalladiumEnterprise.dsProjActualVSBudget()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PartDescription1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arProjActVSBudget
     Inherits GrapeCity.ActiveReports.SectionReport
 
@@ -85,7 +85,7 @@ Partial Public Class arProjActVSBudget
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.asat = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsProjActualVSBudget1 = New NorreLio.ObberenEnterprise.dsProjActualVSBudget()
+        Me.DsProjActualVSBudget1 = New NorreLio.PalladiumEnterprise.dsProjActualVSBudget()
         Me.VarianceCostQty = New GrapeCity.ActiveReports.Data.Field()
         Me.VarianceCostValue = New GrapeCity.ActiveReports.Data.Field()
         Me.VarianceRevenueQty = New GrapeCity.ActiveReports.Data.Field()

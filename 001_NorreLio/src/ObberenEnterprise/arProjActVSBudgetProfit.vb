@@ -4,7 +4,7 @@ Imports GrapeCity.ActiveReports.Document
 Imports System.Drawing.Printing
 #End Region
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arProjActVSBudgetProfit
 #Region "Connection Variables"
 #End Region

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arProjMiss
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -43,7 +43,7 @@ Partial Public Class arProjMiss
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsProjMiss1 = New NorreLio.ObberenEnterprise.dsProjMiss()
+        Me.DsProjMiss1 = New NorreLio.PalladiumEnterprise.dsProjMiss()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.DocNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -409,7 +409,7 @@ Partial Public Class arProjMiss
     Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsProjMiss1 As NorreLio.ObberenEnterprise.dsProjMiss
+    Friend WithEvents DsProjMiss1 As NorreLio.PalladiumEnterprise.dsProjMiss
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
 End Class

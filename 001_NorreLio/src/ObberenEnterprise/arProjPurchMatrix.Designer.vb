@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arProjPurchMatrix
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -87,7 +87,7 @@ Partial Class arProjPurchMatrix
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.asat = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsProjSalesMatrix1 = New NorreLio.ObberenEnterprise.dsProjSalesMatrix()
+        Me.DsProjSalesMatrix1 = New NorreLio.PalladiumEnterprise.dsProjSalesMatrix()
         Me.chkExcludeCOG = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.PartNumber1,System.ComponentModel.ISupportInitialize).BeginInit
         CType(Me.PartDescription1,System.ComponentModel.ISupportInitialize).BeginInit
@@ -1341,7 +1341,7 @@ Partial Class arProjPurchMatrix
     Private WithEvents Label10 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label11 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label12 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsProjSalesMatrix1 As NorreLio.ObberenEnterprise.dsProjSalesMatrix
+    Friend WithEvents DsProjSalesMatrix1 As NorreLio.PalladiumEnterprise.dsProjSalesMatrix
     Private WithEvents InvValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label13 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label14 As GrapeCity.ActiveReports.SectionReportModel.Label

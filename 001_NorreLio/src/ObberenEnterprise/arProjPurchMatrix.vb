@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports GrapeCity.ActiveReports
 Imports Obberen
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Landscape A4 section report over tblMatrix, grouped by ProjectNumber, with a subtotal per
 ''' project and grand totals at the end. The code here sets the number formats, trims quantity

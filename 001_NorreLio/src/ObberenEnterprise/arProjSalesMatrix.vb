@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Landscape A4 report over tblMatrix of dsProjSalesMatrix, with one group per ProjectNumber. A
 ''' group header prints each time ProjectNumber changes, so rows must arrive sorted by project or a
@@ -94,7 +94,7 @@ Public Class arProjSalesMatrix
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.asat = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsProjSalesMatrix1 = New NorreLio.ObberenEnterprise.dsProjSalesMatrix()
+        Me.DsProjSalesMatrix1 = New NorreLio.PalladiumEnterprise.dsProjSalesMatrix()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PartDescription1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.QuoteQty1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1207,7 +1207,7 @@ Public Class arProjSalesMatrix
     ''' This is the DataSource of the report. The caller fills its tblMatrix table, and all detail
     ''' rows and totals are computed from that table alone.
     ''' </summary>
-    Friend WithEvents DsProjSalesMatrix1 As NorreLio.ObberenEnterprise.dsProjSalesMatrix
+    Friend WithEvents DsProjSalesMatrix1 As NorreLio.PalladiumEnterprise.dsProjSalesMatrix
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -8,7 +8,7 @@ Imports GrapeCity.ActiveReports.PageReportModel
 Imports GrapeCity.ActiveReports.Extensibility.Rendering
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports GrapeCity.ActiveReports.Interfaces.Rendering
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Summary description for arRecurringInvoice.
 '''</summary>
@@ -54,7 +54,7 @@ Partial Public Class arRecurringInvoice
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsRecurringInvoice = New NorreLio.ObberenEnterprise.dsRecurringInvoice()
+        Me.DsRecurringInvoice = New NorreLio.PalladiumEnterprise.dsRecurringInvoice()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports DDCssLib
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arRecurringInvoice
 
     Public Sub New()

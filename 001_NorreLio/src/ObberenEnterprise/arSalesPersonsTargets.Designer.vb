@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arSalesPersonsTargets
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -41,7 +41,7 @@ Partial Class arSalesPersonsTargets
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsSalesPersonsTargets1 = New NorreLio.ObberenEnterprise.dsSalesPersonsTargets()
+        Me.DsSalesPersonsTargets1 = New NorreLio.PalladiumEnterprise.dsSalesPersonsTargets()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -508,7 +508,7 @@ Partial Class arSalesPersonsTargets
     Private WithEvents Text11 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsSalesPersonsTargets1 As NorreLio.ObberenEnterprise.dsSalesPersonsTargets
+    Friend WithEvents DsSalesPersonsTargets1 As NorreLio.PalladiumEnterprise.dsSalesPersonsTargets
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

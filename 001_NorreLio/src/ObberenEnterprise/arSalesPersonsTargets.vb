@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports GrapeCity.ActiveReports.Document
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Formats are set in ReportStart so they are in place before any row or total prints.
 ''' </summary>

@@ -1,5 +1,5 @@
 Imports NorreLio.ObberenEnterprise
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arSalesSummaryByCustomer
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -38,7 +38,7 @@ Partial Public Class arSalesSummaryByCustomer
         Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo
         Me.Text7 = New GrapeCity.ActiveReports.SectionReportModel.Label
-        Me.DsSalesSummary1 = New NorreLio.ObberenEnterprise.dsSalesSummary
+        Me.DsSalesSummary1 = New NorreLio.PalladiumEnterprise.dsSalesSummary
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter

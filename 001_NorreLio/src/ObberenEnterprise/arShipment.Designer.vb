@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arShipment
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -42,7 +42,7 @@ Partial Public Class arShipment
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsShipment1 = New NorreLio.ObberenEnterprise.dsShipment()
+        Me.DsShipment1 = New NorreLio.PalladiumEnterprise.dsShipment()
         Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.TextBox3 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
@@ -583,7 +583,7 @@ Partial Public Class arShipment
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsShipment1 As NorreLio.ObberenEnterprise.dsShipment
+    Friend WithEvents DsShipment1 As NorreLio.PalladiumEnterprise.dsShipment
     Private WithEvents RemainQty1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents InvOrdNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

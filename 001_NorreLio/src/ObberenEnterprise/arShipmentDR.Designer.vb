@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arShipmentDR
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -46,7 +46,7 @@ Partial Public Class arShipmentDR
 		Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-		Me.DsShipment1 = New NorreLio.ObberenEnterprise.dsShipment()
+		Me.DsShipment1 = New NorreLio.PalladiumEnterprise.dsShipment()
 		Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
 		Me.TextBox3 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
 		Me.TextBox2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arStockCountSheets
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -64,7 +64,7 @@ Partial Public Class arStockCountSheets
         Me.Line2 = New GrapeCity.ActiveReports.SectionReportModel.Line()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsStockCount1 = New NorreLio.ObberenEnterprise.dsStockCount()
+        Me.DsStockCount1 = New NorreLio.PalladiumEnterprise.dsStockCount()
         Me.Location = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ShowQty = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ShowSerialLot = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -735,7 +735,7 @@ Partial Public Class arStockCountSheets
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsStockCount1 As NorreLio.ObberenEnterprise.dsStockCount
+    Friend WithEvents DsStockCount1 As NorreLio.PalladiumEnterprise.dsStockCount
     Friend WithEvents Location As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ShowQty As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arStockCountSheetsQty
 	Inherits GrapeCity.ActiveReports.SectionReport
@@ -70,7 +70,7 @@ Partial Public Class arStockCountSheetsQty
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.Location = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ShowQty = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsStockCount1 = New NorreLio.ObberenEnterprise.dsStockCount()
+        Me.DsStockCount1 = New NorreLio.PalladiumEnterprise.dsStockCount()
         Me.ShowSerialLot = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arSubLedger
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -47,7 +47,7 @@ Partial Public Class arSubLedger
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsSubLedger1 = New NorreLio.ObberenEnterprise.dsSubLedger()
+        Me.DsSubLedger1 = New NorreLio.PalladiumEnterprise.dsSubLedger()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Account = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

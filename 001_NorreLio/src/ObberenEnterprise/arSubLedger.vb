@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports System.Drawing.Printing
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arSubLedger
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arTaxDetail
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -68,7 +68,7 @@ Partial Public Class arTaxDetail
         Me.SumofOtherTax2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofLineTotal2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupNameModuleTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsTaxDetail1 = New NorreLio.ObberenEnterprise.dsTaxDetail()
+        Me.DsTaxDetail1 = New NorreLio.PalladiumEnterprise.dsTaxDetail()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportTitle = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -1054,7 +1054,7 @@ Partial Public Class arTaxDetail
     Private WithEvents SumofTaxAmount2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofOtherTax2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofLineTotal2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsTaxDetail1 As NorreLio.ObberenEnterprise.dsTaxDetail
+    Friend WithEvents DsTaxDetail1 As NorreLio.PalladiumEnterprise.dsTaxDetail
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportTitle As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arTaxDetailInv
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -43,7 +43,7 @@ Partial Public Class arTaxDetailInv
         Me.SumofAmtSubToTax1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofTaxAmount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsTaxDetailInv1 = New Global.NorreLio.ObberenEnterprise.dsTaxDetailInv()
+        Me.DsTaxDetailInv1 = New Global.NorreLio.PalladiumEnterprise.dsTaxDetailInv()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportTitle = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arTaxDetailInv
 
     Private Sub arTaxDetailInv_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arTaxSummary
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arTaxSummary
         Me.SumofTaxAmount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofOtherTax1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofLineTotal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsTaxSum1 = New NorreLio.ObberenEnterprise.dsTaxSum()
+        Me.DsTaxSum1 = New NorreLio.PalladiumEnterprise.dsTaxSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportTitle = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -647,7 +647,7 @@ Partial Public Class arTaxSummary
     Private WithEvents SumofTaxAmount1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofOtherTax1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofLineTotal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsTaxSum1 As NorreLio.ObberenEnterprise.dsTaxSum
+    Friend WithEvents DsTaxSum1 As NorreLio.PalladiumEnterprise.dsTaxSum
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportTitle As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Tax summary grouped by TaxName, then Refundable, then Type, with one detail row per tax code.
 ''' </summary>
@@ -59,7 +59,7 @@ Public Class arTaxSummaryCodes
         Me.SumofAmtSubToTax1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofTaxAmount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofOtherTax1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsTaxSumCodes1 = New NorreLio.ObberenEnterprise.dsTaxSumCodes()
+        Me.DsTaxSumCodes1 = New NorreLio.PalladiumEnterprise.dsTaxSumCodes()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportTitle = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.LineTotal = New GrapeCity.ActiveReports.Data.Field()

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendAgedRG
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -93,7 +93,7 @@ Partial Public Class arVendAgedRG
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.GroupByTerms = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsVendorAgedRG1 = New NorreLio.ObberenEnterprise.dsVendorAgedRG()
+        Me.DsVendorAgedRG1 = New NorreLio.PalladiumEnterprise.dsVendorAgedRG()
         Me.NewPagePerVendor = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.TransType1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DocNumber2, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arVendAgedRG
 
     Public Sub New()

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports System.ComponentModel
 Imports System.Drawing
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendAgedRGByName
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -93,7 +93,7 @@ Partial Public Class arVendAgedRGByName
     Private WithEvents GroupNameVendorDescription1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofAmount15 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Friend WithEvents NewPagePerVendor As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsVendorAgedRG1 As NorreLio.ObberenEnterprise.dsVendorAgedRG
+    Friend WithEvents DsVendorAgedRG1 As NorreLio.PalladiumEnterprise.dsVendorAgedRG
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arVendAgedRGByName))
@@ -178,7 +178,7 @@ Partial Public Class arVendAgedRGByName
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.GroupByTerms = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.NewPagePerVendor = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsVendorAgedRG1 = New NorreLio.ObberenEnterprise.dsVendorAgedRG()
+        Me.DsVendorAgedRG1 = New NorreLio.PalladiumEnterprise.dsVendorAgedRG()
         CType(Me.TransType1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DocNumber2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DueDate1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arVendAgedRGByName
 
     ''' <summary>

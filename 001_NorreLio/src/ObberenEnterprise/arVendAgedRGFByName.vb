@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Aged payables detail report bound to the tblVendorAged table of dsVendAgedRGF. Groups nest as
 ''' Currency, Grouping, Terms, supplier Name and TransID, with footers closing in reverse order.

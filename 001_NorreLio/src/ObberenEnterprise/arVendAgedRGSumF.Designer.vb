@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendAgedRGSumF
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -72,7 +72,7 @@ Partial Public Class arVendAgedRGSumF
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.GroupByTerms = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsVendAgedRGSumF1 = New NorreLio.ObberenEnterprise.dsVendAgedRGSumF()
+        Me.DsVendAgedRGSumF1 = New NorreLio.PalladiumEnterprise.dsVendAgedRGSumF()
         CType(Me.Name1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.AmountTotal1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -911,6 +911,6 @@ Partial Public Class arVendAgedRGSumF
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents GroupByTerms As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsVendAgedRGSumF1 As NorreLio.ObberenEnterprise.dsVendAgedRGSumF
+    Friend WithEvents DsVendAgedRGSumF1 As NorreLio.PalladiumEnterprise.dsVendAgedRGSumF
 End Class
 End Namespace

@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arVendAgedRGSumF
 
     Private Sub arVendAgedRGSumF_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

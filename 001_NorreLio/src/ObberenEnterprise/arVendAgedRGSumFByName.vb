@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arVendAgedRGSumFByName
 
     Private Sub arVendAgedRGSumFByName_ReportStart(sender As Object, e As System.EventArgs) Handles Me.ReportStart

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendorAccrualByItem
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -63,7 +63,7 @@ Partial Public Class arVendorAccrualByItem
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsVendorAccrual1 = New NorreLio.ObberenEnterprise.dsVendorAccrual()
+        Me.DsVendorAccrual1 = New NorreLio.PalladiumEnterprise.dsVendorAccrual()
         CType(Me.Vendor1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.JournalDate1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DocNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -696,7 +696,7 @@ Partial Public Class arVendorAccrualByItem
     Private WithEvents TextBox6 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox7 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox8 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsVendorAccrual1 As NorreLio.ObberenEnterprise.dsVendorAccrual
+    Friend WithEvents DsVendorAccrual1 As NorreLio.PalladiumEnterprise.dsVendorAccrual
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents UnitPrice1 As GrapeCity.ActiveReports.SectionReportModel.TextBox

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Section report over tblVendorAccrual, grouped by Vendor and then DocNumber. A group breaks
 ''' whenever its field value changes, so rows must arrive sorted by vendor and then document.
@@ -59,7 +59,7 @@ Public Class arVendorAccrualByVendor
         Me.Text1 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SubTotalAmount1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsVendorAccrual1 = New NorreLio.ObberenEnterprise.dsVendorAccrual()
+        Me.DsVendorAccrual1 = New NorreLio.PalladiumEnterprise.dsVendorAccrual()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -634,7 +634,7 @@ Public Class arVendorAccrualByVendor
     Private WithEvents Text1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents SubTotalAmount1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsVendorAccrual1 As NorreLio.ObberenEnterprise.dsVendorAccrual
+    Friend WithEvents DsVendorAccrual1 As NorreLio.PalladiumEnterprise.dsVendorAccrual
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

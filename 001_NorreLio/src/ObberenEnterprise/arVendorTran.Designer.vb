@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendorTran
 
@@ -46,7 +46,7 @@ Partial Public Class arVendorTran
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label7 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents ReportInfo3 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsCustTran1 As NorreLio.ObberenEnterprise.dsCustTran
+    Friend WithEvents DsCustTran1 As NorreLio.PalladiumEnterprise.dsCustTran
     Private WithEvents TextBox2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupNameCustomername1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupNameCurrency1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -108,7 +108,7 @@ Partial Public Class arVendorTran
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsCustTran1 = New NorreLio.ObberenEnterprise.dsCustTran()
+        Me.DsCustTran1 = New NorreLio.PalladiumEnterprise.dsCustTran()
         CType(Me.Date1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Reference1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Transaction1, System.ComponentModel.ISupportInitialize).BeginInit()

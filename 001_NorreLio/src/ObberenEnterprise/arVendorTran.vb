@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports.Document.Section
 Imports System.Windows.Forms
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class arVendorTran
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format

@@ -6,7 +6,7 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 Imports System.ComponentModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <ToolboxBitmap(GetType(ExportOptions), "report.bmp")> _
 Public Class CachedcrVendorAccrualByVendor
     Inherits Component

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' One currency entry for the comparison dropdown; strCurrName stays Nothing until assigned.
 ''' </summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class clsComboboxCurrencyIncomeMulti
     Private _strCurrName As String
     ''' <summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class clsComboboxHistory1BalSheetComp
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Same shape as clsComboboxHistory1BalSheetComp, but a distinct type for the second period.
 ''' </summary>

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class dsDeliveryAdvice
     Inherits Global.System.Data.DataSet
     

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 Imports NorreLio.Palladium.Common.Settings
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmAccountItemAlloc
 
     Private blnFormLoading As Boolean = False

@@ -3,7 +3,7 @@ Imports C1.Win.C1FlexGrid
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmBrowserAP
     Inherits System.Windows.Forms.Form
 

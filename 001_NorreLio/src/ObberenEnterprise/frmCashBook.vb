@@ -1,6 +1,6 @@
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' MDI container for one bank account session. The account is chosen once at load, and every child
 ''' screen opened from here is tied to that account.

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Class frmCompanyOptions
 	Inherits System.Windows.Forms.Form
 

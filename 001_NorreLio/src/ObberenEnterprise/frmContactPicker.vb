@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmContactPicker
     Private blnFormLoading As Boolean = False
     Private enumContactsFrom As ContactOptions = ContactOptions.Customers

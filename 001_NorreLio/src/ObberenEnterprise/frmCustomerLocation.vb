@@ -6,7 +6,7 @@ Imports Obberen.Entities
 Imports System.Data.SqlClient
 Imports System.Drawing
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmCustomerLocation
     Public blnIsUserTrackingActivate As Integer = 0
     Public blnIsEdit As Boolean = False

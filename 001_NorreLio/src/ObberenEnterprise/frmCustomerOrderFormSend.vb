@@ -6,7 +6,7 @@ Imports System.IO
 Imports Obberen.Controls
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmCustomerOrderFormSend
 
     Public Delegate Sub SetTextCallback(ByVal [text] As String, ByVal tb As Label)

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmCustomerRenumber
 
     Private Sub frmCustomerRenumber_Load(sender As Object, e As EventArgs) Handles MyBase.Load

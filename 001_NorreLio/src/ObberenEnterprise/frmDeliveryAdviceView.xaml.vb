@@ -4,7 +4,7 @@ Imports Obberen.Controls
 Imports Obberen.Entities
 Imports Obberen.ViewModels
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmDeliveryAdviceView
 
 #Region "Declaration"

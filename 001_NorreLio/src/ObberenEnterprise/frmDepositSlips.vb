@@ -1,7 +1,7 @@
 Imports Obberen.DAL
 Imports NorreLio.Obberen
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmDepositSlips
     Inherits System.Windows.Forms.Form
 

@@ -5,7 +5,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits Form
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits System.Windows.Forms.Form
 

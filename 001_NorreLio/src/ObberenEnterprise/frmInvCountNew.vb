@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 Imports C1.C1Excel
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmInvCountNew
     Inherits System.Windows.Forms.Form
 

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports RennoLia
 Imports NorreLio.Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmInvDimensions
 
     Private Sub frmInvDimensions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _

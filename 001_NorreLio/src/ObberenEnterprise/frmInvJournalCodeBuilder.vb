@@ -1,6 +1,6 @@
 Imports NorreLio.Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmInvJournalCodeBuilder
     Dim blnCheckAll As Boolean = False
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

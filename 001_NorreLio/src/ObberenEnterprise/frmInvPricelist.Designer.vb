@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Class frmInvPricelist
     Inherits System.Windows.Forms.Form
 

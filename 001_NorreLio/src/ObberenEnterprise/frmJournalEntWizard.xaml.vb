@@ -4,7 +4,7 @@ Imports System.Windows.Input
 Imports NorreLio.Obberen
 Imports NorreLio.Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
     Public Class frmJournalEntWizard
 
         Dim dal As Global.Obberen.DAL.DAL

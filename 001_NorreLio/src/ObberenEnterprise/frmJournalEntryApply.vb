@@ -1,6 +1,6 @@
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Dialog that lists open, unsettled AP or AR documents in one currency and collects the ones the
 ''' user applies, with debit, credit and local amounts, in flxAPARApplied. Grid columns: 1 Number, 2

@@ -1,6 +1,6 @@
 Imports Obberen.DAL
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmManufactureJobClose
     Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Imports System.IO
 Imports Obberen.Common.Helpers
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureJobs
     Inherits System.Windows.Forms.Form
 

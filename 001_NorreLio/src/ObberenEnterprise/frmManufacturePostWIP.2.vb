@@ -6,7 +6,7 @@ Imports C1.Win.C1FlexGrid
 Imports Obberen.DataAccess.Repository
 Imports NorreLio.Palladium.Common.Settings
 Imports Obberen.BusinessService
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufacturePostWIP
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,6 @@
 Imports System.Xml
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufacturePostWIP
     Inherits System.Windows.Forms.Form
 

@@ -1,11 +1,11 @@
 Imports NorreLio.Palladium.Common.Settings
 
-Imports NorreLio.ObberenEnterprise.Constants
-Imports NorreLio.ObberenEnterprise.Enumerations
-Imports NorreLio.ObberenEnterprise.frmManufacture
-Imports NorreLio.ObberenEnterprise.mSystemVariables
+Imports NorreLio.PalladiumEnterprise.Constants
+Imports NorreLio.PalladiumEnterprise.Enumerations
+Imports NorreLio.PalladiumEnterprise.frmManufacture
+Imports NorreLio.PalladiumEnterprise.mSystemVariables
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufacturePostWIP
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmManufactureWorkOrders
     Inherits System.Windows.Forms.Form
@@ -75,7 +75,7 @@ Partial Class frmManufactureWorkOrders
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.tpgJobs = New System.Windows.Forms.TabPage()
-        Me.fgcWorkOrder = New NorreLio.ObberenEnterprise.FlexGroupControl()
+        Me.fgcWorkOrder = New NorreLio.PalladiumEnterprise.FlexGroupControl()
         Me.ToolStrip2 = New System.Windows.Forms.ToolStrip()
         Me.btnJobNew = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
@@ -719,7 +719,7 @@ Partial Class frmManufactureWorkOrders
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tpgJobs As System.Windows.Forms.TabPage
-    Friend WithEvents fgcWorkOrder As NorreLio.ObberenEnterprise.FlexGroupControl
+    Friend WithEvents fgcWorkOrder As NorreLio.PalladiumEnterprise.FlexGroupControl
     Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnJobInclude As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator

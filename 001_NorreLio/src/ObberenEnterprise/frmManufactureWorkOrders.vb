@@ -4,13 +4,13 @@ Imports Obberen.DAL
 Imports Obberen.Controls
 Imports Obberen.DataAccess.Repository
 Imports Obberen.Entities
-Imports NorreLio.ObberenEnterprise.PalAlertMessage
-Imports NorreLio.ObberenEnterprise.clCommon
-Imports NorreLio.ObberenEnterprise.clEapHLComponents
-Imports NorreLio.ObberenEnterprise.clEapHLObjects
-Imports NorreLio.ObberenEnterprise.clEapHLItems
+Imports NorreLio.PalladiumEnterprise.PalAlertMessage
+Imports NorreLio.PalladiumEnterprise.clCommon
+Imports NorreLio.PalladiumEnterprise.clEapHLComponents
+Imports NorreLio.PalladiumEnterprise.clEapHLObjects
+Imports NorreLio.PalladiumEnterprise.clEapHLItems
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmManufactureWorkOrders
 
     Private Sub frmManufactureWorkOrders_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPOSDrawerAssign
 
     Private Sub frmPOSDrawerAssign_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPOSQtyChg
 
     Private Sub frmPOSQtyChg_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPOSSalesRemoveItem
 
     Private Sub frmSalesRemoveItem_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

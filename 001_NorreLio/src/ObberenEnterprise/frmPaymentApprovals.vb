@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Obberen.Common.Tax
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmPaymentApprovals
 	Inherits System.Windows.Forms.Form
 

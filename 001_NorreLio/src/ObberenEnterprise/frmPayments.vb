@@ -9,7 +9,7 @@ Imports NorreLio.Obberen.DataAccess.Repository
 Imports NorreLio.PalComLibDB
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmPayments
     Inherits System.Windows.Forms.Form
 

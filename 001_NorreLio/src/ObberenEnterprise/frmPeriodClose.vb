@@ -1,6 +1,6 @@
 Imports Obberen.BusinessService
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPeriodClose
 
 #Region " Button Click Events "

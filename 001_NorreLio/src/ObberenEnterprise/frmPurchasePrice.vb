@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPurchasePrice
     Private Sub frmSalesPrice_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Columns(1) is ColumnHeader4, because the list takes headers in AddRange order;

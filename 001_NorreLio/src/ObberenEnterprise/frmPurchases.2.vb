@@ -3,7 +3,7 @@ Option Explicit On
 Imports Obberen.DAL
 #End Region
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Friend Class frmPurchases
     Inherits System.Windows.Forms.Form
 

@@ -1,18 +1,18 @@
 Imports System.Data.SqlClient
-Imports NorreLio.ObberenEnterprise.mDataAccess
-Imports NorreLio.ObberenEnterprise.mGlobal
-Imports NorreLio.ObberenEnterprise.mPurchases
-Imports NorreLio.ObberenEnterprise.mReports
-Imports NorreLio.ObberenEnterprise.mSystem
-Imports NorreLio.ObberenEnterprise.mSheetLookup
-Imports NorreLio.ObberenEnterprise.mDevexGridFunctions
-Imports NorreLio.ObberenEnterprise.mControlGlobal
-Imports NorreLio.ObberenEnterprise.ObberenBusinessModel
-Imports NorreLio.ObberenEnterprise.ObberenBusinessModel.mSystemConstants
+Imports NorreLio.PalladiumEnterprise.mDataAccess
+Imports NorreLio.PalladiumEnterprise.mGlobal
+Imports NorreLio.PalladiumEnterprise.mPurchases
+Imports NorreLio.PalladiumEnterprise.mReports
+Imports NorreLio.PalladiumEnterprise.mSystem
+Imports NorreLio.PalladiumEnterprise.mSheetLookup
+Imports NorreLio.PalladiumEnterprise.mDevexGridFunctions
+Imports NorreLio.PalladiumEnterprise.mControlGlobal
+Imports NorreLio.PalladiumEnterprise.ObberenBusinessModel
+Imports NorreLio.PalladiumEnterprise.ObberenBusinessModel.mSystemConstants
 Imports NorreLio.ObberenControls
-Imports NorreLio.ObberenEnterprise.mData
+Imports NorreLio.PalladiumEnterprise.mData
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Friend Class frmPurchases
     Inherits System.Windows.Forms.Form
 #Region " Common "

@@ -1,6 +1,6 @@
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Picks one purchase document by row selection or, with allowMultiple, several by checkbox that
 ''' share one vendor and one discount. In single mode the choice is in strPickedDocNumber and

@@ -2,7 +2,7 @@ Imports C1.Win.C1FlexGrid
 Imports NorreLio.Obberen.Common
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptAssetDepreciationSetup
 
     Private Sub frmRptAssetDepreciationSetup_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptAssetEfficiency
 
     Private OptionsForm As frmRptAssetEfficiencySetup

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Obberen.Common
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptBudgetIncomeSetup
 
     Private dteMaxJourDate As Date

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Selection dialog for the cancelled sales documents report. The customer and user lists are
 ''' filled from cleared order documents, and OK is enabled only when each filter has a selection or

@@ -1,7 +1,7 @@
 Imports NorreLio.Obberen.Common
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptCenterMisAlloc
     ''' <summary>
     ''' Holds the last setup accepted with OK and stays Nothing until the first one.

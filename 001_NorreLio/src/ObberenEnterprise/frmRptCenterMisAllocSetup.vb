@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Dialog that collects a financial year and a start and finish date for the missing-allocations
 ''' report. It closes with OK only when the start date is not after the finish date.

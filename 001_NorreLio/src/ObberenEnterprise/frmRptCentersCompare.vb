@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports GrapeCity.ActiveReports.Viewer.Win
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptCentersCompare
     Dim OptionsForm As frmRptCentersCompareSetup
     Dim aReport As arCentersCompare

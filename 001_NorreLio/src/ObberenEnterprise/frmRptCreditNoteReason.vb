@@ -3,7 +3,7 @@ Imports C1.C1Excel
 Imports System.ComponentModel
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports NorreLio.Palladium.Common.Settings
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptCreditNoteReason
     Dim OptionsForm As frmRptCreditNoteReasonSetup
     Dim aReport As arCreditNoteReasons

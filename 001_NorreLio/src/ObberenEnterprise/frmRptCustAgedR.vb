@@ -15,7 +15,7 @@ Imports Obberen.DataAccess.Constants.Finance
 Imports Obberen.DataAccess.Constants.Settings.Accounting
 Imports Obberen.DataAccess.Constants.Settings.Security
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmRptCustAgedR
     Inherits System.Windows.Forms.Form
 

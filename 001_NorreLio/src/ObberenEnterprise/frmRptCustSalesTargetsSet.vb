@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Setup dialog for the sales targets report. The caller reads the pickers, chkIncTaxes and the
 ''' year option after a DialogResult of OK.

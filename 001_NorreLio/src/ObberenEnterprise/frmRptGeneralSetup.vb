@@ -1,7 +1,7 @@
 Imports NorreLio.Obberen.UserInterface
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Setup dialog for the general ledger report. DialogResult.OK is set only in OK_Button_Click,
 ''' after the date check.

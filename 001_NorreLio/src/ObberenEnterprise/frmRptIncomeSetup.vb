@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports System.Drawing.Text
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptIncomeSetup
 #Region " General Declarations "
 

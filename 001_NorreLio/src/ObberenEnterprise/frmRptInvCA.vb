@@ -5,7 +5,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Export.Excel.Section
 Imports GrapeCity.ActiveReports.Export.Pdf.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvCA
     Dim OptionsForm As frmRptInvCASetup
     Dim aReport As arInvCostAnalysis

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvLedger
 
     Private OptionsForm As frmRptInvLedgerSetup

@@ -5,7 +5,7 @@ Imports NorreLio.Obberen.Entities
 Imports NorreLio.Obberen.ViewModels
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvLedgerSetup
 
     Private Sub frmRptIncomeSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Report form that keeps two copies of each layout: the shown report and an export copy run with
 ''' headers trimmed and no wrapping.

@@ -1,6 +1,6 @@
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvPurchaseBudgetSetup
     Private dteMaxJourDate As Date
     Private dteMaxJourDateLY As Date = mSysVariables.dteLYEnded

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvRepackingSetup
 
 #Region " Form Events "

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 #End Region
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Setup dialog for the inventory valuation report. The caller reads the chosen options and the
 ''' selected rows of lvwItems after an OK result.

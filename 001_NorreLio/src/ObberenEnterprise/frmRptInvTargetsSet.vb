@@ -1,6 +1,6 @@
 Imports NorreLio.Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvTargetsSet
     Dim dteMaxJourDate As Date
     Private dteMaxJourDateLY As Date = Settings.mSysVariables.dteLYEnded

@@ -1,6 +1,6 @@
 Imports NorreLio.Obberen
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptItemWhereUsed
     Private OptionsForm As frmRptItemWhereUsedSetup
     Private aReport As arItemWhereUsed

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Setup dialog for the where-used report. It lists one kind of entry at a time, and OK requires at
 ''' least one selected row.

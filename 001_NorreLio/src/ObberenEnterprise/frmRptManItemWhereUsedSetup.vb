@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Setup dialog for the where-used report. The user picks a source list (asset accounts, account
 ''' sets, categories, items, services or all inventory), narrows it by search text and inactive

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Setup dialog for the work-in-progress report. The caller reads the chosen options and the
 ''' selected rows of the four lists after a DialogResult of OK.

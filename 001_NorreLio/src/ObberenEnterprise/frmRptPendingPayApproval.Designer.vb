@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports GrapeCity.ActiveReports.Export.Excel.Section
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmRptPendingPayApproval
     Inherits System.Windows.Forms.Form

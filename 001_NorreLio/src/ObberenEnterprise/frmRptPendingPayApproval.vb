@@ -1,7 +1,7 @@
 Imports NorreLio.Obberen.Common
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptPendingPayApproval
 
     Dim OptionsForm As frmRptPendingPayApprovalSetup

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptPrjResourcesSet
 
     Private Sub frmRptPrjResourcesSet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptSalesPersonsTargets
     Private OptionsForm As frmRptSalesPersonsTargetsSet
     Private aReport As arSalesPersonsTargets

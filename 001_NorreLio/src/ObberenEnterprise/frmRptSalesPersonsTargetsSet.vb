@@ -1,6 +1,6 @@
 Imports NorreLio.Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptSalesPersonsTargetsSet
     Private dteMaxJourDate As Date
     ''' <summary>

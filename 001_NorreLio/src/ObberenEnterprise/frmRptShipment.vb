@@ -5,7 +5,7 @@ Imports GrapeCity.ActiveReports
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Report viewer for shipments. The grouping (customer or delivery route) and the form (summary or
 ''' detailed) come from the setup dialog. The viewer shows one report, and a second copy with

@@ -9,7 +9,7 @@ Imports Obberen.Common.Enums
 Imports Obberen.DAL
 Imports Obberen.Views.CRM
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 

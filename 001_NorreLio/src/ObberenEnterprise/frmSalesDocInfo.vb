@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Shows one customer's open invoices, open orders or open quotes. The caller creates the form and
 ''' then calls exactly one of the Load methods, which picks the grid, the columns and the

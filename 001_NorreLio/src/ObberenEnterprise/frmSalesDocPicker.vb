@@ -9,7 +9,7 @@ Imports Obberen.Common
 Imports Obberen.Entities
 Imports RennoLia
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Friend Class frmSalesDocPicker
     Inherits System.Windows.Forms.Form

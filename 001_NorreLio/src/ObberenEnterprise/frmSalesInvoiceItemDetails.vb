@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmSalesInvoiceItemDetails
     Dim strDocNumber As String
     Dim strServiceType As String

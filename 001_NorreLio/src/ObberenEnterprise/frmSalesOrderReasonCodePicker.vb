@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmSalesOrderReasonCodePicker
 
     Private Sub frmSalesOrderReasonCodePicker_Load(sender As Object, e As EventArgs) Handles MyBase.Load

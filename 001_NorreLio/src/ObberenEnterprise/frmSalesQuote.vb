@@ -3,7 +3,7 @@ Imports Obberen.Controls
 Imports Obberen.Controls.mdlStrings
 Imports Obberen.Common.DataTypes
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 
 Partial Public Class frmSalesQuote
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSerialNumbers
     Inherits Form
 

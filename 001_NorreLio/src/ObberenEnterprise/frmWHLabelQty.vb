@@ -4,7 +4,7 @@ Imports NorreLio.Obberen.Entities.FormSettings
 Imports NorreLio.Obberen.ViewModels.FormSettings
 Imports System.Data.SqlClient
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmWHLabelQty
 
     Friend blnInvPrint As Boolean = False

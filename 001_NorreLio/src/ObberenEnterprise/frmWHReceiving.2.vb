@@ -5,11 +5,11 @@ Imports Obberen.Common
 Imports Obberen.Common.Helpers
 Imports NorreLio.Obberen.Common.Tax
 Imports NorreLio.Palladium.Common.Settings
-Imports NorreLio.ObberenEnterprise.clsInventory
+Imports NorreLio.PalladiumEnterprise.clsInventory
 Imports NorreLio.Obberen.Common.Logger
 Imports NorreLio.Obberen.Common.Data
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmWHReceiving
     Inherits System.Windows.Forms.Form
 

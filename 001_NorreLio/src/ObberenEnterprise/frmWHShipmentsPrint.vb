@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Imports My.Resources
 Imports NorreLio.Obberen.ViewModels
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Lists shipments whose packing slips are not yet printed and prints, previews or emails them.
 ''' Every action works on the checked rows and ends by offering to mark them printed.

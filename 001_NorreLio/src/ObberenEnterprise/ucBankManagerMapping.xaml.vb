@@ -5,7 +5,7 @@ Imports System.Windows.Controls
 Imports DevExpress.Xpf.LayoutControl
 Imports Obberen.DAL
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucBankManagerMapping
     Public blnIsEdit As Boolean = False
     Public blnIsLoading As Boolean = True

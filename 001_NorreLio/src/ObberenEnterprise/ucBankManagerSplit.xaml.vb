@@ -1,6 +1,6 @@
 Imports Obberen.DAL
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Splits one bank statement line across several customer, vendor, bank transfer or general ledger
 ''' rows. The split is accepted only when Amount Left is zero.

@@ -2,7 +2,7 @@ Imports Obberen.Controls
 Imports Obberen.BusinessService
 Imports Obberen.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucDepreciateAssets
     Inherits System.Windows.Controls.UserControl
 

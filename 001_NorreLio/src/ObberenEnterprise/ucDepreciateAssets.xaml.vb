@@ -8,7 +8,7 @@ Imports DevExpress.Xpf.Grid
 Imports System.Windows.Data
 Imports NorreLio.Obberen.ViewModels.Finance.Assets
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucDepreciateAssets
     Inherits System.Windows.Controls.UserControl
 

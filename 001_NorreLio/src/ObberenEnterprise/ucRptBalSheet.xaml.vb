@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports NorreLio.Obberen.Common
 Imports Obberen.DAL
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class ucRptBalSheet
 
     'Report NEW EDIT

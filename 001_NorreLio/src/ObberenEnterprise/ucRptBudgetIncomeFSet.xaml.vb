@@ -3,7 +3,7 @@ Imports NorreLio.Obberen.Common
 Imports Obberen.ViewModels.ControlPanel
 Imports Obberen.Views
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Dialog that collects the as-at date, budget and filters, builds dsBudgetIncomeF and opens
 ''' arBudgetIncomeF in a viewer.

@@ -4,7 +4,7 @@ Imports System.Windows.Interop
 Imports NorreLio.Obberen.Common
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 
     Partial Public Class ucRptContractReconcilation
 

@@ -5,7 +5,7 @@ Imports NorreLio.Palladium.Common.Settings
 
 #End Region
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Interaction logic for ucRptContractReconciliation.xaml
 ''' </summary>

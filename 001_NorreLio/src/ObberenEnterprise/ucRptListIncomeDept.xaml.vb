@@ -9,7 +9,7 @@ Imports System.Windows
 Imports NorreLio.Obberen.Common
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class ucRptListIncomeDept
     Inherits System.Windows.Window
 

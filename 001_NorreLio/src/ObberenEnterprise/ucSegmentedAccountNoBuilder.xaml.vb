@@ -6,7 +6,7 @@ Imports DevExpress.Xpf.Grid
 Imports Obberen.DAL
 Imports System.Windows.Controls
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class ucSegmentedAccountNoBuilder
 
         Private parentForm As New Windows.Forms.Form

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports System.Windows.Interop
 Imports System.Windows.Controls
 Imports NorreLio.Obberen.Common
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Interaction logic for ucUsage.xaml
 ''' </summary>

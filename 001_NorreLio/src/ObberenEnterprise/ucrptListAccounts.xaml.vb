@@ -3,9 +3,9 @@ Imports GrapeCity.ActiveReports.Export.Word.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports Obberen.DAL
 Imports Obberen.Common
-Imports NorreLio.ObberenEnterprise.Common
+Imports NorreLio.PalladiumEnterprise.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Window that loads the chart of accounts for the current or previous year, lets the segment
 ''' filter narrow the rows, and shows the result in a report viewer. The same instance can be

@@ -6,9 +6,9 @@ Imports GrapeCity.ActiveReports.SectionReportModel
 Imports NorreLio.Test
 Imports Obberen.Common
 Imports Obberen.DAL
-Imports NorreLio.ObberenEnterprise.Common
+Imports NorreLio.PalladiumEnterprise.Common
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Viewer panel that exports the loaded document as PDF, Excel or Word, or emails it with the files
 ''' in lstFilePaths attached.

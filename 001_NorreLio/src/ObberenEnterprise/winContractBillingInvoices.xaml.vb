@@ -8,12 +8,12 @@ Imports Obberen.DataAccess.Repository
 Imports Obberen.Entities
 Imports Obberen.ViewModels
 Imports PalModals
-Imports NorreLio.ObberenEnterprise.PalMailKit
-Imports NorreLio.ObberenEnterprise.PalOpenPop
+Imports NorreLio.PalladiumEnterprise.PalMailKit
+Imports NorreLio.PalladiumEnterprise.PalOpenPop
 Imports Obberen.Entities.Reports
 
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class winContractBillingInvoices
     Inherits System.Windows.Window
 

@@ -1,11 +1,11 @@
 Imports System.Data
 Imports System.Data.SqlClient
-Imports NorreLio.ObberenEnterprise.clCommon
+Imports NorreLio.PalladiumEnterprise.clCommon
 Imports System.Windows
 Imports DevExpress.Xpf.Grid
-Imports NorreLio.ObberenEnterprise.clSalesReportsViewModel
+Imports NorreLio.PalladiumEnterprise.clSalesReportsViewModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class winPurchaseReorder
     Inherits System.Windows.Window
 

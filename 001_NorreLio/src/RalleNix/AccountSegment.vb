@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class AccountSegment
     ''' <summary>
     ''' Despite the name, this holds the segment's numeric identifier and defaults to 0.

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
     <ToolboxBitmap(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
     Public Class CachedcrCustAgedRGSumByName
         Inherits Component

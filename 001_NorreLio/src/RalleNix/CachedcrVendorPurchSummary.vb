@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <ToolboxBitmap(GetType(CrystalDecisions.Shared.ExportOptions), "report.bmp")> _
 Public Class CachedcrVendorPurchSummary
     Inherits System.ComponentModel.Component

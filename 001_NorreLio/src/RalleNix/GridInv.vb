@@ -4,7 +4,7 @@ Imports System.Data
 Imports System.Data.SqlTypes
 Imports System.Data.SqlClient
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Row model for the grid. WebstoreItem is the editable tick, and WebstoreItemCheck keeps the value
 ''' it had when loaded.

@@ -4,7 +4,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports System.Data.SqlClient
 
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Public Class arAssetDetail
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -531,7 +531,7 @@ Public Class arAssetDetail
     Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsAssets1 As NorreLio.RalleNix.dsAssets
+    Friend WithEvents DsAssets1 As NorreLio.PalladiumEnterprise.dsAssets
     Private WithEvents SR_assetRep As GrapeCity.ActiveReports.SectionReportModel.SubReport
 End Class
 End Namespace

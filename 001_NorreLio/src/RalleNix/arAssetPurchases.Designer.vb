@@ -6,7 +6,7 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Summary description for arAssetPurchases.
 ''' </summary>
@@ -49,7 +49,7 @@ Partial Class arAssetPurchases
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label7 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsAssetPurchases1 As NorreLio.RalleNix.dsAssetPurchases
+    Friend WithEvents DsAssetPurchases1 As NorreLio.PalladiumEnterprise.dsAssetPurchases
     Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label9 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents decInsuredValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -109,7 +109,7 @@ Partial Class arAssetPurchases
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsAssetPurchases1 = New NorreLio.RalleNix.dsAssetPurchases()
+        Me.DsAssetPurchases1 = New NorreLio.PalladiumEnterprise.dsAssetPurchases()
         CType(Me.strAssetCode1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.strAssetDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.decQuantity1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -2,7 +2,7 @@ Option Explicit On
 Option Strict Off
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arAssetPurchases
 
     Public Sub New()

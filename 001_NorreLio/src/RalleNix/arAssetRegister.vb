@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Section report for the fixed-asset register. It shows one detail row per asset and one group per
 ''' AssetType with subtotals, and puts the grand totals in the page footer. Most amount columns are
@@ -1189,7 +1189,7 @@ Public Class arAssetRegister
     ''' </summary>
     Private Sub arAssetRegister_ReportStart(sender As Object, e As EventArgs) Handles MyBase.ReportStart
 
-        If NorreLio.RalleNix.mSystemVariables.PL_CurrencyDecimal = 2 Then
+        If NorreLio.PalladiumEnterprise.mSystemVariables.PL_CurrencyDecimal = 2 Then
             Me.txtOpeningCost.OutputFormat = "#,##0.00"
             Me.txtAdditions.OutputFormat = "#,##0.00"
             Me.txtDisposals.OutputFormat = "#,##0.00"

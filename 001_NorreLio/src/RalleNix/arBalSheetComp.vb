@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' This is a comparative balance sheet bound to tblBalSheet. It groups rows by Type and then by
 ''' intAccClass, and shows two periods side by side on landscape A4.
@@ -79,7 +79,7 @@ Public Class arBalSheetComp
     Friend WithEvents Period1 As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Period2 As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-    Friend WithEvents DsBalSheetComp1 As NorreLio.RalleNix.dsBalSheetComp
+    Friend WithEvents DsBalSheetComp1 As NorreLio.PalladiumEnterprise.dsBalSheetComp
     Friend WithEvents LiabEquity As GrapeCity.ActiveReports.Data.Field
     Friend WithEvents LiabEquity2 As GrapeCity.ActiveReports.Data.Field
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
@@ -151,7 +151,7 @@ Public Class arBalSheetComp
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period1 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsBalSheetComp1 = New NorreLio.RalleNix.dsBalSheetComp()
+        Me.DsBalSheetComp1 = New NorreLio.PalladiumEnterprise.dsBalSheetComp()
         Me.LiabEquity = New GrapeCity.ActiveReports.Data.Field()
         Me.LiabEquity2 = New GrapeCity.ActiveReports.Data.Field()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arBillOfMaterials
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -57,7 +57,7 @@ Partial Public Class arBillOfMaterials
         Me.SumOfReqCost = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.SumOfEconCost = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.txtReqQtyMACST = New GrapeCity.ActiveReports.SectionReportModel.TextBox
-        Me.DsBillOfMaterials1 = New NorreLio.RalleNix.dsBillOfMaterials
+        Me.DsBillOfMaterials1 = New NorreLio.PalladiumEnterprise.dsBillOfMaterials
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -816,7 +816,7 @@ Partial Public Class arBillOfMaterials
     Private WithEvents Text11 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Text12 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsBillOfMaterials1 As NorreLio.RalleNix.dsBillOfMaterials
+    Friend WithEvents DsBillOfMaterials1 As NorreLio.PalladiumEnterprise.dsBillOfMaterials
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DecimalPlaces As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports GrapeCity.ActiveReports.Data
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arBillOfMaterials
 
     Public srBOMSummary As arBillOfMaterialsSR

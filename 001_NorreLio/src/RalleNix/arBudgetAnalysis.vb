@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Public Class arBudgetAnalysis
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Public Class arBudgetAnalysis
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsBudgetAnalysis1 = New NorreLio.RalleNix.dsBudgetAnalysis()
+        Me.DsBudgetAnalysis1 = New NorreLio.PalladiumEnterprise.dsBudgetAnalysis()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Required1, System.ComponentModel.ISupportInitialize).BeginInit()

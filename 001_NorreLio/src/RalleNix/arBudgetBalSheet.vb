@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Public Class arBudgetBalSheet
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Public Class arBudgetBalSheet
         Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.AccountClass2 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsBudgetBalSheet1 = New NorreLio.RalleNix.dsBudgetBalSheet()
+        Me.DsBudgetBalSheet1 = New NorreLio.PalladiumEnterprise.dsBudgetBalSheet()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -693,7 +693,7 @@ Public Class arBudgetBalSheet
     Private WithEvents GroupHeaderSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents AccountClass2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsBudgetBalSheet1 As NorreLio.RalleNix.dsBudgetBalSheet
+    Friend WithEvents DsBudgetBalSheet1 As NorreLio.PalladiumEnterprise.dsBudgetBalSheet
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arCancelledSalesDocuments
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -40,7 +40,7 @@ Partial Public Class arCancelledSalesDocuments
     Private WithEvents DocNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents ClosedDate1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsClosedSO1 As NorreLio.RalleNix.dsClosedSO
+    Friend WithEvents DsClosedSO1 As NorreLio.PalladiumEnterprise.dsClosedSO
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
@@ -96,7 +96,7 @@ Partial Public Class arCancelledSalesDocuments
         Me.ClosedDate1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.ReasonCode1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsClosedSO1 = New NorreLio.RalleNix.dsClosedSO()
+        Me.DsClosedSO1 = New NorreLio.PalladiumEnterprise.dsClosedSO()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Layout comes from the ActiveReports designer. Rows bind to table tblCentDocs of the dataset
 ''' field, and each detail DataField must match a column name there.

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arCustAgedRGF
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -91,7 +91,7 @@ Partial Class arCustAgedRGF
         Me.Text5 = New GrapeCity.ActiveReports.SectionReportModel.Label
         Me.DocNumber1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.SumofAmount15 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
-        Me.DsCustAgedRGF1 = New NorreLio.RalleNix.dsCustAgedRGF
+        Me.DsCustAgedRGF1 = New NorreLio.PalladiumEnterprise.dsCustAgedRGF
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -1376,7 +1376,7 @@ Partial Class arCustAgedRGF
     Private WithEvents CountofAmount11 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Text5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents DocNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsCustAgedRGF1 As NorreLio.RalleNix.dsCustAgedRGF
+    Friend WithEvents DsCustAgedRGF1 As NorreLio.PalladiumEnterprise.dsCustAgedRGF
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents AsAt As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Period2 As GrapeCity.ActiveReports.SectionReportModel.Parameter

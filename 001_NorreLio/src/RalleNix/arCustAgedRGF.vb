@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustAgedRGF
     ''' <summary>
     ''' This runs before any section is formatted, so the formats hold for every row and total. A

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustAgedRGSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -57,7 +57,7 @@ Partial Public Class arCustAgedRGSum
         Me.SumofAmount21 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount31 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount41 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustAgedRGSum1 = New NorreLio.RalleNix.dsCustAgedRGSum()
+        Me.DsCustAgedRGSum1 = New NorreLio.PalladiumEnterprise.dsCustAgedRGSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -3,7 +3,7 @@ Imports DDCssLib
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustAgedRGSum
 
     Public Sub New()

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustAgedRGSumByName
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Partial Public Class arCustAgedRGSumByName
     Private WithEvents SumofAmount21 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofAmount31 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofAmount41 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsCustAgedRGSum1 As NorreLio.RalleNix.dsCustAgedRGSum
+    Friend WithEvents DsCustAgedRGSum1 As NorreLio.PalladiumEnterprise.dsCustAgedRGSum
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
@@ -120,7 +120,7 @@ Partial Public Class arCustAgedRGSumByName
         Me.SumofAmount21 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount31 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofAmount41 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustAgedRGSum1 = New NorreLio.RalleNix.dsCustAgedRGSum()
+        Me.DsCustAgedRGSum1 = New NorreLio.PalladiumEnterprise.dsCustAgedRGSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

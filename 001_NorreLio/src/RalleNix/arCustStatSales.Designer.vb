@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustStatSales
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -96,7 +96,7 @@ Partial Public Class arCustStatSales
         Me.CoVAT = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsCustStatSales1 = New NorreLio.RalleNix.dsCustStatSales()
+        Me.DsCustStatSales1 = New NorreLio.PalladiumEnterprise.dsCustStatSales()
         Me.FromDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ToDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period1Amt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,6 +1,6 @@
 Imports System.IO
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustStatSales
 
     Public Sub New()

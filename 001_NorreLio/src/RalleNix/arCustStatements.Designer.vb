@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arCustStatements
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -82,7 +82,7 @@ Partial Class arCustStatements
         Me.Line5 = New GrapeCity.ActiveReports.SectionReportModel.Line()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.Line1 = New GrapeCity.ActiveReports.SectionReportModel.Line()
-        Me.DsCustStatements1 = New NorreLio.RalleNix.dsCustStatements()
+        Me.DsCustStatements1 = New NorreLio.PalladiumEnterprise.dsCustStatements()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoAddress1 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.CoAddress2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

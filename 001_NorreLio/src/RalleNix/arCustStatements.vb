@@ -1,6 +1,6 @@
 Imports Palladium.DAL
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustStatements
 
     Public Sub New()

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustTran
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -51,7 +51,7 @@ Partial Public Class arCustTran
         Me.TextBox5 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox6 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TotalCustomername1 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsCustTran1 = New NorreLio.RalleNix.dsCustTran()
+        Me.DsCustTran1 = New NorreLio.PalladiumEnterprise.dsCustTran()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -677,7 +677,7 @@ Partial Public Class arCustTran
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Private WithEvents GroupHeaderSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsCustTran1 As NorreLio.RalleNix.dsCustTran
+    Friend WithEvents DsCustTran1 As NorreLio.PalladiumEnterprise.dsCustTran
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arCustTrans
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -79,7 +79,7 @@ Partial Public Class arCustTrans
         Me.CountofAmount11 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Text5 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.DocNumber1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustAgedRGF1 = New NorreLio.RalleNix.dsCustAgedRGF()
+        Me.DsCustAgedRGF1 = New NorreLio.PalladiumEnterprise.dsCustAgedRGF()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

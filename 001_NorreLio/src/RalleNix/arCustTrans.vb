@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Groups nest Currency, then Terms, then Name, then TransID. A group breaks whenever its field
 ''' changes, so rows must arrive ordered by those keys or a subtotal splits.

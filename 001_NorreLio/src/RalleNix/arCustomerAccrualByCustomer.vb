@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arCustomerAccrualByCustomer
 
   Private Sub arCustomerAccrualByCustomer_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arFinancialPreview
     Inherits GrapeCity.ActiveReports.SectionReport

@@ -3,7 +3,7 @@ Imports Palladium.Common
 Imports System
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arFinancialPreview
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format

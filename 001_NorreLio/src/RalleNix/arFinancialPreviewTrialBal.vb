@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' A trial balance report grouped by account type. It shows amounts before journal, the journal
 ''' entries and after journal, with column totals and profit after tax in the report footer.
@@ -66,7 +66,7 @@ Public Class arFinancialPreviewTrialBal
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsFinancialReportPreview = New NorreLio.RalleNix.dsFinancialReportPreview()
+        Me.DsFinancialReportPreview = New NorreLio.PalladiumEnterprise.dsFinancialReportPreview()
         Me.Title = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNameType1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()

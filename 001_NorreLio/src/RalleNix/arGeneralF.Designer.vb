@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Summary description for arGeneralF.
 '''</summary>

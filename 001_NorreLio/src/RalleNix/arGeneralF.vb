@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports System.Drawing.Printing
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arGeneralF
 
     Public Sub New()

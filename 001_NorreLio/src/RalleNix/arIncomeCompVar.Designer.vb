@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arIncomeCompVar
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -63,7 +63,7 @@ Partial Public Class arIncomeCompVar
         Me.GroupHeaderSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.AccountClass1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsIncomeComp1 = New NorreLio.RalleNix.dsIncomeComp()
+        Me.DsIncomeComp1 = New NorreLio.PalladiumEnterprise.dsIncomeComp()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -1070,7 +1070,7 @@ Partial Public Class arIncomeCompVar
     Private WithEvents GroupHeaderSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents AccountClass1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection3 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsIncomeComp1 As NorreLio.RalleNix.dsIncomeComp
+    Friend WithEvents DsIncomeComp1 As NorreLio.PalladiumEnterprise.dsIncomeComp
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvAgedSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Partial Public Class arInvAgedSum
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsInvAgedSum1 = New NorreLio.RalleNix.dsInvAgedSum()
+        Me.DsInvAgedSum1 = New NorreLio.PalladiumEnterprise.dsInvAgedSum()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period2Name = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period3Name = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -918,7 +918,7 @@ Partial Public Class arInvAgedSum
     Private WithEvents Text16 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsInvAgedSum1 As NorreLio.RalleNix.dsInvAgedSum
+    Friend WithEvents DsInvAgedSum1 As NorreLio.PalladiumEnterprise.dsInvAgedSum
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

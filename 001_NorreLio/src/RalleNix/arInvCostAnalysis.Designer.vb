@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvCostAnalysis
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -64,7 +64,7 @@ Partial Public Class arInvCostAnalysis
         Me.scUnitCostSum = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.acUnitCostSum = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.sumOnHand = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsInvCostAnalysis1 = New NorreLio.RalleNix.dsInvCostAnalysis()
+        Me.DsInvCostAnalysis1 = New NorreLio.PalladiumEnterprise.dsInvCostAnalysis()
         CType(Me.Number1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.description1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.OnHand1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -814,7 +814,7 @@ Partial Public Class arInvCostAnalysis
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents TextBox2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooter4 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsInvCostAnalysis1 As NorreLio.RalleNix.dsInvCostAnalysis
+    Friend WithEvents DsInvCostAnalysis1 As NorreLio.PalladiumEnterprise.dsInvCostAnalysis
     Private WithEvents acValueSum As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents lrcUnitCostSum As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents lrcValueSum As GrapeCity.ActiveReports.SectionReportModel.TextBox

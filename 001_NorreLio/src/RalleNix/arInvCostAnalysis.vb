@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvCostAnalysis
 
     Private Sub arIncomeCostAnalysis_ReportStart(sender As System.Object, e As System.EventArgs) Handles Me.ReportStart

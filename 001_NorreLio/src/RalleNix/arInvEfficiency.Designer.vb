@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvEfficiency
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -52,7 +52,7 @@ Partial Public Class arInvEfficiency
         Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsInvEfficiency1 = New NorreLio.RalleNix.dsInvEfficiency()
+        Me.DsInvEfficiency1 = New NorreLio.PalladiumEnterprise.dsInvEfficiency()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -1,6 +1,6 @@
 Imports System.Math
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvEfficiency
 
     ''' <summary>

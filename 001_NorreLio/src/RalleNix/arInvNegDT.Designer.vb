@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvNegDT
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -47,7 +47,7 @@ Partial Public Class arInvNegDT
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvNegDT1 = New NorreLio.RalleNix.dsInvNegDT()
+        Me.DsInvNegDT1 = New NorreLio.PalladiumEnterprise.dsInvNegDT()
         CType(Me.JournalDate1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Source1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Location1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -523,7 +523,7 @@ Partial Public Class arInvNegDT
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsInvNegDT1 As NorreLio.RalleNix.dsInvNegDT
+    Friend WithEvents DsInvNegDT1 As NorreLio.PalladiumEnterprise.dsInvNegDT
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label

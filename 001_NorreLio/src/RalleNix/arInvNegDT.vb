@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvNegDT
 
     Private Sub arInvNegDT_ReportStart(sender As Object, e As EventArgs) Handles MyBase.ReportStart

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arInvPricelistTracking
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -58,7 +58,7 @@ Partial Class arInvPricelistTracking
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvPricelistTracking1 = New NorreLio.RalleNix.dsInvPricelistTracking()
+        Me.DsInvPricelistTracking1 = New NorreLio.PalladiumEnterprise.dsInvPricelistTracking()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.UpdatedDate1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -558,7 +558,7 @@ Partial Class arInvPricelistTracking
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label7 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsInvPricelistTracking1 As NorreLio.RalleNix.dsInvPricelistTracking
+    Friend WithEvents DsInvPricelistTracking1 As NorreLio.PalladiumEnterprise.dsInvPricelistTracking
     Private WithEvents TextBox1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label9 As GrapeCity.ActiveReports.SectionReportModel.Label
 End Class

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvPricelistTracking
 
     Private Sub Section3_Format(sender As Object, e As EventArgs) Handles Section3.Format

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvPurchaseBudget
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -54,7 +54,7 @@ Partial Public Class arInvPurchaseBudget
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvPurchaseTargets1 = New NorreLio.RalleNix.dsInvPurchaseTargets()
+        Me.DsInvPurchaseTargets1 = New NorreLio.PalladiumEnterprise.dsInvPurchaseTargets()
         Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.TextBox1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooter1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
@@ -689,7 +689,7 @@ Partial Public Class arInvPurchaseBudget
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents YearToDateBudget1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsInvPurchaseTargets1 As NorreLio.RalleNix.dsInvPurchaseTargets
+    Friend WithEvents DsInvPurchaseTargets1 As NorreLio.PalladiumEnterprise.dsInvPurchaseTargets
     Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label9 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label10 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports System.Drawing.Printing
 
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Vendor groups break whenever VendorName changes, so rows must arrive sorted by vendor.
 ''' </summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arInvSynSumSRBin
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -23,7 +23,7 @@ Partial Public Class arInvSynSumSRBin
         Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter
         Me.PartNumber = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.ShowSerialLot = New GrapeCity.ActiveReports.SectionReportModel.Parameter
-        Me.DsInvSynSumBin1 = New NorreLio.RalleNix.dsInvSynSumBin
+        Me.DsInvSynSumBin1 = New NorreLio.PalladiumEnterprise.dsInvSynSumBin
         Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader
         Me.GroupFooter1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter
         Me.BinCode = New GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -146,7 +146,7 @@ Partial Public Class arInvSynSumSRBin
     Private WithEvents Qty1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Friend WithEvents PartNumber As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ShowSerialLot As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsInvSynSumBin1 As NorreLio.RalleNix.dsInvSynSumBin
+    Friend WithEvents DsInvSynSumBin1 As NorreLio.PalladiumEnterprise.dsInvSynSumBin
     Private WithEvents GroupHeader1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupFooter1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
     Friend WithEvents BinCode As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arInvSynSumSRBin
     Public ds As dsInvSynSumBin
     Public Sub New()

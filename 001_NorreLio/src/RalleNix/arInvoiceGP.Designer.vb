@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 '''   Summary description for arInvoiceGP.
 ''' </summary>
@@ -36,7 +36,7 @@ Public Class arInvoiceGP
     Private WithEvents SumofGP1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TotalPct1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Text12 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsInvoiceGP1 As NorreLio.RalleNix.dsInvoiceGP
+    Friend WithEvents DsInvoiceGP1 As NorreLio.PalladiumEnterprise.dsInvoiceGP
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents EndDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -106,7 +106,7 @@ Public Class arInvoiceGP
         Me.SumofGP1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TotalPct1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.Text12 = New GrapeCity.ActiveReports.SectionReportModel.Label()
-        Me.DsInvoiceGP1 = New NorreLio.RalleNix.dsInvoiceGP()
+        Me.DsInvoiceGP1 = New NorreLio.PalladiumEnterprise.dsInvoiceGP()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

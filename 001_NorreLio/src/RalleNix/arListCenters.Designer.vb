@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arListCenters
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -9,7 +9,7 @@ Partial Public Class arListCenters
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents DsListCenters1 As NorreLio.RalleNix.dsListCenters
+    Friend WithEvents DsListCenters1 As NorreLio.PalladiumEnterprise.dsListCenters
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(arListCenters))
@@ -39,7 +39,7 @@ Partial Public Class arListCenters
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text9 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsListCenters1 = New NorreLio.RalleNix.dsListCenters()
+        Me.DsListCenters1 = New NorreLio.PalladiumEnterprise.dsListCenters()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.Level11, System.ComponentModel.ISupportInitialize).BeginInit()

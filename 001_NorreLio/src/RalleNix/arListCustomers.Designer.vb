@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arListCustomers
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -45,7 +45,7 @@ Partial Public Class arListCustomers
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text12 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsListCustomers1 = New NorreLio.RalleNix.dsListCustomers()
+        Me.DsListCustomers1 = New NorreLio.PalladiumEnterprise.dsListCustomers()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.strVendName1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -522,7 +522,7 @@ Partial Public Class arListCustomers
     Private WithEvents Text13 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text12 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsListCustomers1 As NorreLio.RalleNix.dsListCustomers
+    Friend WithEvents DsListCustomers1 As NorreLio.PalladiumEnterprise.dsListCustomers
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo

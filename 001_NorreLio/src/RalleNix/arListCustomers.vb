@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Layout, tblCustomers data binding and CoName/ReportFooter parameters are set in the designer
 ''' partial.

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arListInventory
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -44,7 +44,7 @@ Partial Public Class arListInventory
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsListInventory1 = New NorreLio.RalleNix.dsListInventory()
+        Me.DsListInventory1 = New NorreLio.PalladiumEnterprise.dsListInventory()
         CType(Me.strPartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.strDesc1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.strAcctSet1, System.ComponentModel.ISupportInitialize).BeginInit()

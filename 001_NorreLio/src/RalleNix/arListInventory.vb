@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arListInventory
 
     Public Sub New()

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arManJobStatus
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -47,7 +47,7 @@ Partial Public Class arManJobStatus
         Me.PageFooter1 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsManJobStatus1 = New NorreLio.RalleNix.dsManJobStatus()
+        Me.DsManJobStatus1 = New NorreLio.PalladiumEnterprise.dsManJobStatus()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -581,7 +581,7 @@ Partial Public Class arManJobStatus
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
 
     End Sub
-    Friend WithEvents DsManJobStatus1 As NorreLio.RalleNix.dsManJobStatus
+    Friend WithEvents DsManJobStatus1 As NorreLio.PalladiumEnterprise.dsManJobStatus
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports NorreLio.Palladium.Common
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arManJobStatus
     Dim srManJobStatus As arManJobStatusSR
 

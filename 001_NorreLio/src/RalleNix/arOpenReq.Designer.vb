@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arOpenReq
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -46,9 +46,9 @@ Partial Public Class arOpenReq
         Me.txtGrpTotalAmount = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsStockCount1 = New NorreLio.RalleNix.dsStockCount()
+        Me.DsStockCount1 = New NorreLio.PalladiumEnterprise.dsStockCount()
         Me.FromToDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvIssue1 = New NorreLio.RalleNix.dsInvIssue()
+        Me.DsInvIssue1 = New NorreLio.PalladiumEnterprise.dsInvIssue()
         CType(Me.txtPartNumber, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtDesc, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtIssueQty, System.ComponentModel.ISupportInitialize).BeginInit()

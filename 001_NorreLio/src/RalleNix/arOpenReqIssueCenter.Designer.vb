@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arOpenReqIssueCenter
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -40,9 +40,9 @@ Partial Public Class arOpenReqIssueCenter
         Me.txtGrpTotalAmount = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsStockCount1 = New NorreLio.RalleNix.dsStockCount()
+        Me.DsStockCount1 = New NorreLio.PalladiumEnterprise.dsStockCount()
         Me.FromToDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsInvIssue1 = New NorreLio.RalleNix.dsInvIssue()
+        Me.DsInvIssue1 = New NorreLio.PalladiumEnterprise.dsInvIssue()
         CType(Me.txtLocation, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TextBox3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtDate, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -447,13 +447,13 @@ Partial Public Class arOpenReqIssueCenter
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsStockCount1 As NorreLio.RalleNix.dsStockCount
+    Friend WithEvents DsStockCount1 As NorreLio.PalladiumEnterprise.dsStockCount
     Private WithEvents txtLocation As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label
     Friend WithEvents FromToDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents TextBox2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupNameName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsInvIssue1 As NorreLio.RalleNix.dsInvIssue
+    Friend WithEvents DsInvIssue1 As NorreLio.PalladiumEnterprise.dsInvIssue
     Private WithEvents TextBox3 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents txtGrpTotalAmount As GrapeCity.ActiveReports.SectionReportModel.TextBox

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document.Section
 Imports GrapeCity.ActiveReports.Graphics
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arOpenReqIssueCenter
     Public Sub New()
         MyBase.New()

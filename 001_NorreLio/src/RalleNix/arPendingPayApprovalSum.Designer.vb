@@ -2,7 +2,7 @@ Imports DDCssLib
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports System.ComponentModel
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arPendingPayApprovalSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -34,7 +34,7 @@ Partial Class arPendingPayApprovalSum
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsPendingPaymentApproval1 = New NorreLio.RalleNix.dsPendingPaymentApproval()
+        Me.DsPendingPaymentApproval1 = New NorreLio.PalladiumEnterprise.dsPendingPaymentApproval()
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNamestrVendName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()

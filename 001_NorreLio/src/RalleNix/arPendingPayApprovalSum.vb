@@ -1,5 +1,5 @@
 Imports GrapeCity.ActiveReports
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPendingPayApprovalSum
 
     Private Sub arPendingPayApprovalSum_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart

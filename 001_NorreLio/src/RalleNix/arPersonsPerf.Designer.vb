@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPersonsPerf
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -56,7 +56,7 @@ Partial Public Class arPersonsPerf
         Me.AvgofGP1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.GroupMargin1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox
         Me.Text15 = New GrapeCity.ActiveReports.SectionReportModel.Label
-        Me.DsPersonsPerf1 = New NorreLio.RalleNix.dsPersonsPerf
+        Me.DsPersonsPerf1 = New NorreLio.PalladiumEnterprise.dsPersonsPerf
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -780,7 +780,7 @@ Partial Public Class arPersonsPerf
     Private WithEvents AvgofGP1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupMargin1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Text15 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsPersonsPerf1 As NorreLio.RalleNix.dsPersonsPerf
+    Friend WithEvents DsPersonsPerf1 As NorreLio.PalladiumEnterprise.dsPersonsPerf
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter

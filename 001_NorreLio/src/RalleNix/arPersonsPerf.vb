@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPersonsPerf
 
     Public Sub New()

@@ -3,7 +3,7 @@ Imports GrapeCity.ActiveReports.Document
 Imports System.ComponentModel
 Imports System.Drawing.Printing
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Sales person performance detail report, grouped by sales person and then by category. It shows
 ''' revenue, COGS, GP and margin per document, with a subtotal for each category, each sales person
@@ -70,7 +70,7 @@ Public Class arPersonsPerfG
 		Me.SumofGP1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
 		Me.Text2 = New GrapeCity.ActiveReports.SectionReportModel.Label()
 		Me.CategoryMargin1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-		Me.DsPersonsPerfG1 = New NorreLio.RalleNix.dsPersonsPerfG()
+		Me.DsPersonsPerfG1 = New NorreLio.PalladiumEnterprise.dsPersonsPerfG()
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -848,7 +848,7 @@ Public Class arPersonsPerfG
 	Private WithEvents SumofGP1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
 	Private WithEvents Text2 As GrapeCity.ActiveReports.SectionReportModel.Label
 	Private WithEvents CategoryMargin1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsPersonsPerfG1 As NorreLio.RalleNix.dsPersonsPerfG
+    Friend WithEvents DsPersonsPerfG1 As NorreLio.PalladiumEnterprise.dsPersonsPerfG
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arPersonsSalesSum
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -41,7 +41,7 @@ Partial Public Class arPersonsSalesSum
         Me.GroupNameName1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.SumofTotalCost1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsCustSalesSummary1 = New NorreLio.RalleNix.dsCustSalesSummary()
+        Me.DsCustSalesSummary1 = New NorreLio.PalladiumEnterprise.dsCustSalesSummary()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

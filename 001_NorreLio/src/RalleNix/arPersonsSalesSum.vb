@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arPersonsSalesSum
 
     Private Sub arPersonsSalesSum_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart

@@ -1,5 +1,5 @@
 Imports NorreLio.RalleNix
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
     <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Public Class arProjCashFlow
         Inherits GrapeCity.ActiveReports.SectionReport
@@ -29,7 +29,7 @@ Namespace NorreLio.RalleNix
         Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
         Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
         Private WithEvents PartNumber1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-        Friend WithEvents DsProjResources1 As NorreLio.RalleNix.dsProjResources
+        Friend WithEvents DsProjResources1 As NorreLio.PalladiumEnterprise.dsProjResources
         Private WithEvents AssetDesc As GrapeCity.ActiveReports.SectionReportModel.TextBox
         Private WithEvents DateAssigned As GrapeCity.ActiveReports.SectionReportModel.TextBox
         Private WithEvents DateLeft As GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -76,7 +76,7 @@ Namespace NorreLio.RalleNix
             Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
             Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
             Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-            Me.DsProjResources1 = New NorreLio.RalleNix.dsProjResources()
+            Me.DsProjResources1 = New NorreLio.PalladiumEnterprise.dsProjResources()
             Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
             Me.TextBox5 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
             Me.TextBox6 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arProjCashFlow
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As System.Object, ByVal e As System.EventArgs)

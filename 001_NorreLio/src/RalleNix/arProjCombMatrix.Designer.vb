@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arProjCombMatrix
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -87,7 +87,7 @@ Partial Public Class arProjCombMatrix
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.asat = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsProjCombMatrix1 = New NorreLio.RalleNix.dsProjCombMatrix()
+        Me.DsProjCombMatrix1 = New NorreLio.PalladiumEnterprise.dsProjCombMatrix()
         Me.chkExcludeCOG = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PartDescription1, System.ComponentModel.ISupportInitialize).BeginInit()

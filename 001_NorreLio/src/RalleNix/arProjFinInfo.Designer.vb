@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arProjFinInfo
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -85,7 +85,7 @@ Partial Public Class arProjFinInfo
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsProjResources1 = New NorreLio.RalleNix.dsProjResources()
+        Me.DsProjResources1 = New NorreLio.PalladiumEnterprise.dsProjResources()
         Me.GroupHeader1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.TextBox5 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox6 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()

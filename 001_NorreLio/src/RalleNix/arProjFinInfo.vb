@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arProjFinInfo
 
     Private Sub GroupHeaderSection1_Format(sender As System.Object, e As System.EventArgs)

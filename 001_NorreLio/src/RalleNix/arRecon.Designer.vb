@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arRecon
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -48,7 +48,7 @@ Partial Public Class arRecon
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsRecon1 = New NorreLio.RalleNix.dsRecon()
+        Me.DsRecon1 = New NorreLio.PalladiumEnterprise.dsRecon()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DocDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StatStart = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -730,7 +730,7 @@ Partial Public Class arRecon
     Private WithEvents Text16 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
     Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Friend WithEvents DsRecon1 As NorreLio.RalleNix.dsRecon
+    Friend WithEvents DsRecon1 As NorreLio.PalladiumEnterprise.dsRecon
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents DocDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StatStart As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arRecon
     Private Sub Section2_Format(sender As Object, e As EventArgs) Handles Section2.Format
         Dim unclearedText As String = "0"

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arSMSLog
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -28,7 +28,7 @@ Partial Public Class arSMSLog
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsSMSLog1 = New NorreLio.RalleNix.dsSMSLog()
+        Me.DsSMSLog1 = New NorreLio.PalladiumEnterprise.dsSMSLog()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Label1 = New GrapeCity.ActiveReports.SectionReportModel.Label()
@@ -369,7 +369,7 @@ Partial Public Class arSMSLog
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsSMSLog1 As NorreLio.RalleNix.dsSMSLog
+    Friend WithEvents DsSMSLog1 As NorreLio.PalladiumEnterprise.dsSMSLog
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label

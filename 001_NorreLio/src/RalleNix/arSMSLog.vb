@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document
 Imports GrapeCity.ActiveReports.SectionReportModel
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arSMSLog
 
     Public Sub New()

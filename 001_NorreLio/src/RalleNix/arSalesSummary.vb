@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Public Class arSalesSummary
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -40,7 +40,7 @@ Public Class arSalesSummary
         Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
         Me.Text7 = New GrapeCity.ActiveReports.SectionReportModel.Label()
         Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-        Me.DsSalesSummary1 = New NorreLio.RalleNix.dsSalesSummary()
+        Me.DsSalesSummary1 = New NorreLio.PalladiumEnterprise.dsSalesSummary()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.EndDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -491,7 +491,7 @@ Public Class arSalesSummary
     ''' <summary>
     ''' Friend, so code in the assembly can fill tblSalesSummary before the report runs.
     ''' </summary>
-    Friend WithEvents DsSalesSummary1 As NorreLio.RalleNix.dsSalesSummary
+    Friend WithEvents DsSalesSummary1 As NorreLio.PalladiumEnterprise.dsSalesSummary
     Private WithEvents txtReference As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtExcl As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtTax As GrapeCity.ActiveReports.SectionReportModel.TextBox

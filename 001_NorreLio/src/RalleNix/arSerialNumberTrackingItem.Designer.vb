@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arSerialNumberTrackingItem
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -59,7 +59,7 @@ Partial Public Class arSerialNumberTrackingItem
         Me.SerialLotType = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsSerialNumberTracking1 = New NorreLio.RalleNix.dsSerialNumberTracking()
+        Me.DsSerialNumberTracking1 = New NorreLio.PalladiumEnterprise.dsSerialNumberTracking()
         Me.Qtycalc = New GrapeCity.ActiveReports.Data.Field()
         Me.ReportPara = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         CType(Me.strUserName1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -717,7 +717,7 @@ Partial Public Class arSerialNumberTrackingItem
     Friend WithEvents SerialLotType As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsSerialNumberTracking1 As NorreLio.RalleNix.dsSerialNumberTracking
+    Friend WithEvents DsSerialNumberTracking1 As NorreLio.PalladiumEnterprise.dsSerialNumberTracking
     Friend WithEvents Qtycalc As GrapeCity.ActiveReports.Data.Field
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Public Partial Class arSerialNumberTrackingItemNew
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -70,7 +70,7 @@ Public Partial Class arSerialNumberTrackingItemNew
         Me.TextBox9 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox4 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.TextBox5 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsSerialNumberTrackingNew1 = New NorreLio.RalleNix.dsSerialNumberTrackingNew()
+        Me.DsSerialNumberTrackingNew1 = New NorreLio.PalladiumEnterprise.dsSerialNumberTrackingNew()
         Me.GroupHeader3 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupFooter3 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         CType(Me.TextBox6, System.ComponentModel.ISupportInitialize).BeginInit()

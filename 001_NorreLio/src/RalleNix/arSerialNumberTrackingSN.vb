@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 Imports Palladium.ViewModels
 Imports Palladium.Common
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arSerialNumberTrackingSN
     ''' <summary>
     ''' Running decQty total for the current location, cleared in the location footer.

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arShipmentSummaryDR
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -50,7 +50,7 @@ Partial Public Class arShipmentSummaryDR
 		Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-		Me.DsShipmentSum1 = New NorreLio.RalleNix.dsShipmentSum()
+		Me.DsShipmentSum1 = New NorreLio.PalladiumEnterprise.dsShipmentSum()
 		CType(Me.DocNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.DocDate1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.Type1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -535,7 +535,7 @@ Partial Public Class arShipmentSummaryDR
 	Private WithEvents Label5 As GrapeCity.ActiveReports.SectionReportModel.Label
 	Private WithEvents Label6 As GrapeCity.ActiveReports.SectionReportModel.Label
 	Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
-	Friend WithEvents DsShipmentSum1 As NorreLio.RalleNix.dsShipmentSum
+	Friend WithEvents DsShipmentSum1 As NorreLio.PalladiumEnterprise.dsShipmentSum
 	Private WithEvents ReqDate1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
 	Private WithEvents Label7 As GrapeCity.ActiveReports.SectionReportModel.Label
 	Private WithEvents Label8 As GrapeCity.ActiveReports.SectionReportModel.Label

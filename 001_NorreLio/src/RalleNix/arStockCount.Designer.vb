@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class arStockCount
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -47,7 +47,7 @@ Partial Public Class arStockCount
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-        Me.DsStockCount1 = New NorreLio.RalleNix.dsStockCount()
+        Me.DsStockCount1 = New NorreLio.PalladiumEnterprise.dsStockCount()
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Description1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Available1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -479,7 +479,7 @@ Partial Public Class arStockCount
     Private WithEvents ReportInfo2 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents ReportFooter As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsStockCount1 As NorreLio.RalleNix.dsStockCount
+    Friend WithEvents DsStockCount1 As NorreLio.PalladiumEnterprise.dsStockCount
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label

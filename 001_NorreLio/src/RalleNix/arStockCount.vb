@@ -2,7 +2,7 @@ Imports GrapeCity.ActiveReports.SectionReportModel
 Imports GrapeCity.ActiveReports.Export.Excel.Section
 Imports GrapeCity.ActiveReports.Export
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arStockCount
 
     Private Sub arStockCount_ReportStart(sender As Object, e As EventArgs) Handles Me.ReportStart

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arTrialBal
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -36,7 +36,7 @@ Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
 Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
 Me.GroupNameType1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
 Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-Me.DsTrialBal1 = New NorreLio.RalleNix.dsTrialBal()
+Me.DsTrialBal1 = New NorreLio.PalladiumEnterprise.dsTrialBal()
 Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 Me.Title = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 Me.TotalRevenueDebits = New GrapeCity.ActiveReports.Data.Field()
@@ -547,7 +547,7 @@ End Sub
     Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupNameType1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsTrialBal1 As NorreLio.RalleNix.dsTrialBal
+    Friend WithEvents DsTrialBal1 As NorreLio.PalladiumEnterprise.dsTrialBal
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Title As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class arTrialBalDept
     Inherits GrapeCity.ActiveReports.SectionReport
@@ -39,7 +39,7 @@ Partial Class arTrialBalDept
         Me.GroupHeaderSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNameType1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection2 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsTrialBalDept1 = New NorreLio.RalleNix.dsTrialBalDept()
+        Me.DsTrialBalDept1 = New NorreLio.PalladiumEnterprise.dsTrialBalDept()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Title = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Department = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -512,7 +512,7 @@ Partial Class arTrialBalDept
     Private WithEvents GroupHeaderSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupNameType1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection2 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsTrialBalDept1 As NorreLio.RalleNix.dsTrialBalDept
+    Friend WithEvents DsTrialBalDept1 As NorreLio.PalladiumEnterprise.dsTrialBalDept
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Title As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Department As GrapeCity.ActiveReports.SectionReportModel.Parameter

@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Document.Section
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class arTrialBalDept
 
     Dim TotalRevenueDebits As Decimal = 0

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendAgedRGF
 	Inherits GrapeCity.ActiveReports.SectionReport
@@ -96,7 +96,7 @@ Partial Public Class arVendAgedRGF
     Friend WithEvents txtReference1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents Label4 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents SumofAmount15 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-	Friend WithEvents DsVendAgedRGF1 As NorreLio.RalleNix.dsVendAgedRGF
+	Friend WithEvents DsVendAgedRGF1 As NorreLio.PalladiumEnterprise.dsVendAgedRGF
     Friend WithEvents NewPagePerVendor As GrapeCity.ActiveReports.SectionReportModel.Parameter
 
 	<System.Diagnostics.DebuggerStepThrough()> _
@@ -185,7 +185,7 @@ Partial Public Class arVendAgedRGF
 		Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.GroupByTerms = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-		Me.DsVendAgedRGF1 = New NorreLio.RalleNix.dsVendAgedRGF()
+		Me.DsVendAgedRGF1 = New NorreLio.PalladiumEnterprise.dsVendAgedRGF()
 		Me.NewPagePerVendor = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		CType(Me.TransType1, System.ComponentModel.ISupportInitialize).BeginInit()
 		CType(Me.DocNumber2, System.ComponentModel.ISupportInitialize).BeginInit()

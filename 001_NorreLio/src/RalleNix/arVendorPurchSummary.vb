@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Summary description for arVendorPurchSummary.
 '''</summary>
@@ -61,7 +61,7 @@ Public Class arVendorPurchSummary
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.StartDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.FinishDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter
-        Me.DsVendorPurchSummary1 = New NorreLio.RalleNix.dsVendorPurchSummary
+        Me.DsVendorPurchSummary1 = New NorreLio.PalladiumEnterprise.dsVendorPurchSummary
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         Me.ReportFooter = New GrapeCity.ActiveReports.SectionReportModel.Parameter
         CType(Me.PartNumber1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -612,7 +612,7 @@ Public Class arVendorPurchSummary
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents StartDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents FinishDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
-    Friend WithEvents DsVendorPurchSummary1 As NorreLio.RalleNix.dsVendorPurchSummary
+    Friend WithEvents DsVendorPurchSummary1 As NorreLio.PalladiumEnterprise.dsVendorPurchSummary
     Private WithEvents Label1 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label2 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents Label3 As GrapeCity.ActiveReports.SectionReportModel.Label

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendorRecon
 
@@ -11,7 +11,7 @@ Partial Public Class arVendorRecon
   Private WithEvents CoName1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
   Private WithEvents Section5 As GrapeCity.ActiveReports.SectionReportModel.PageFooter
   Private WithEvents Text14 As GrapeCity.ActiveReports.SectionReportModel.Label
-  Friend WithEvents DsRecon1 As NorreLio.RalleNix.dsRecon
+  Friend WithEvents DsRecon1 As NorreLio.PalladiumEnterprise.dsRecon
   Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
   Friend WithEvents DocDate As GrapeCity.ActiveReports.SectionReportModel.Parameter
   Friend WithEvents Account As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -135,7 +135,7 @@ Partial Public Class arVendorRecon
     Me.Section5 = New GrapeCity.ActiveReports.SectionReportModel.PageFooter()
     Me.Text14 = New GrapeCity.ActiveReports.SectionReportModel.Label()
     Me.ReportInfo2 = New GrapeCity.ActiveReports.SectionReportModel.ReportInfo()
-    Me.DsRecon1 = New NorreLio.RalleNix.dsRecon()
+    Me.DsRecon1 = New NorreLio.PalladiumEnterprise.dsRecon()
     Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.DocDate = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.Account = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

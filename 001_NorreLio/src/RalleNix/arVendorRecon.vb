@@ -1,6 +1,6 @@
 Imports GrapeCity.ActiveReports
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arVendorRecon
 
   Public Sub New()

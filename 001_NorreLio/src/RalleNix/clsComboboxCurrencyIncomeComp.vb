@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class clsComboboxCurrencyIncomeComp
     ''' <summary>
     ''' Starts as Nothing; the setter stores any string unchecked, blanks and duplicates included.

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class clsComboboxHistory1IncomeComp
     ''' <summary>
     ''' Reads 0 until set; any Integer is accepted, including negatives.

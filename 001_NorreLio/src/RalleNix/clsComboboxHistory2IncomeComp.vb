@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class clsComboboxHistory2IncomeComp
     ''' <summary>
     ''' Defaults to 0 before assignment; no range check on stored years.

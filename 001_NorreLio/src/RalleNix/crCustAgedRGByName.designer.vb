@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class crCustAgedRGByName
     Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
     
@@ -25,7 +25,7 @@ Public Class crCustAgedRGByName
     
     Public Overrides Property FullResourceName() As String
         Get
-            Return "NorreLio.RalleNix.crCustAgedRGByName.rpt"
+            Return "NorreLio.PalladiumEnterprise.crCustAgedRGByName.rpt"
         End Get
         Set
             'Do nothing

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class crCustAgedRGFByName
     Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
     
@@ -25,7 +25,7 @@ Public Class crCustAgedRGFByName
     
     Public Overrides Property FullResourceName() As String
         Get
-            Return "NorreLio.RalleNix.crCustAgedRGFByName.rpt"
+            Return "NorreLio.PalladiumEnterprise.crCustAgedRGFByName.rpt"
         End Get
         Set
             'Do nothing

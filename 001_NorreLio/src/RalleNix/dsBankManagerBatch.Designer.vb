@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class dsBankManagerBatch
     Inherits Global.System.Data.DataSet
     

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class dsContract
     Inherits Global.System.Data.DataSet
     

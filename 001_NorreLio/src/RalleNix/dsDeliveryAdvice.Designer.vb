@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Represents a strongly typed in-memory cache of data.
 '''</summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class dsManWIPSum
     Inherits Global.System.Data.DataSet
     

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 '''<summary>
 '''Represents a strongly typed in-memory cache of data.
 '''</summary>

@@ -7,7 +7,7 @@ Imports Palladium.ViewModels
 Imports Palladium.Controls
 
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmCompanyOptions
     Inherits System.Windows.Forms.Form

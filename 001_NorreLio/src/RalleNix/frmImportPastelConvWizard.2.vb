@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits System.Windows.Forms.Form
 

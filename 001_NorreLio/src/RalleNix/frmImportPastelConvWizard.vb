@@ -13,7 +13,7 @@ Imports DevExpress.XtraRichEdit
 Imports DevExpress.XtraEditors.Controls
 Imports Microsoft.Office.Interop
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits System.Windows.Forms.Form
 

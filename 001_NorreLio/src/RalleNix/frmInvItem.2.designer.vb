@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Class frmInvItem
     Inherits System.Windows.Forms.Form
 

@@ -3,7 +3,7 @@ Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
 
 Imports System.Data.SqlClient
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmInvLocImportExport
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Class frmInvSerialNumberType
     Inherits System.Windows.Forms.Form
 

@@ -1,7 +1,7 @@
 Imports DevComponents.DotNetBar
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmJournalEntry
     Inherits System.Windows.Forms.Form
 

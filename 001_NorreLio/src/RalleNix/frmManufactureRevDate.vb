@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmManufactureRevDate
 
 #Region "Variable Definitions"

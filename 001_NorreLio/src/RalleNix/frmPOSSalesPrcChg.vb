@@ -1,5 +1,5 @@
 Imports C1.Win.C1FlexGrid
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPOSSalesPrcChg
 
     Private Sub frmSalesPrcChg_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPOSSalesQty
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click

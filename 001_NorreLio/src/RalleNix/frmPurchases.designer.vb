@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
     Partial Class frmPurchases
         Inherits System.Windows.Forms.Form
 
@@ -14,25 +14,25 @@ Namespace NorreLio.RalleNix
         Friend WithEvents mnuAssetsReallocate As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents btnApprove As System.Windows.Forms.ToolStripButton
         Friend WithEvents btnDecline As System.Windows.Forms.ToolStripButton
-        Friend WithEvents CachedcrSalesTrendsCa1 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa2 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa3 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa4 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa5 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa6 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa7 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa8 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa9 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa10 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa11 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa12 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa13 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa14 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa15 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa16 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa17 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa18 As NorreLio.RalleNix.CachedcrSalesTrendsCa
-        Friend WithEvents CachedcrSalesTrendsCa19 As NorreLio.RalleNix.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa1 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa2 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa3 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa4 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa5 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa6 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa7 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa8 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa9 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa10 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa11 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa12 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa13 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa14 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa15 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa16 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa17 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa18 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
+        Friend WithEvents CachedcrSalesTrendsCa19 As NorreLio.PalladiumEnterprise.CachedcrSalesTrendsCa
         Friend WithEvents mnuChangeVend As System.Windows.Forms.ToolStripButton
         Friend WithEvents mnuFileEditChangeVend As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents tpgDocRef As System.Windows.Forms.TabPage

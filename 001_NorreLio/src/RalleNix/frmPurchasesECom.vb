@@ -1,4 +1,4 @@
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmPurchasesECom
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, _

@@ -1,6 +1,6 @@
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Dialog listing reorder documents whose journal date falls in the chosen range. The caller reads
 ''' the chosen document number from strPickedDocNumber after a DialogResult of OK.

@@ -2,7 +2,7 @@ Option Strict On
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptCoHistSetup
     Dim blnFormLoaded As Boolean = False
 

@@ -1,7 +1,7 @@
 Option Explicit On
 Option Strict On
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptCustProfitabilitySet
     Private Sub frmRptIncomeSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = mSystemVariables.PL_NameCustomer & " " & "Profitability"

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Dialog for open sales order statements. On OK it closes with DialogResult.OK, and with "All"
 ''' chosen every row in lvwNames is selected first.

@@ -1,7 +1,7 @@
 Imports GrapeCity.ActiveReports
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvPurchaseBudget
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.DAL
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvQtyLocSetup
 
     Private Sub frmRptIncomeSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptManMRPSetup
 
 #Region "Form Events"

@@ -1,9 +1,9 @@
 Imports Palladium.ViewModels
-Imports NorreLio.RalleNix.ClPOApprovers
+Imports NorreLio.PalladiumEnterprise.ClPOApprovers
 Imports C1.Win.C1List
 Imports C1.Win.C1Command
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptPendingPOApprovalsSetup
 
     Private lstGroupData As New List(Of String)

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.Palladium.Common.Settings.mSysVariables
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptTrialBalDept
 
     Private OptionsForm As frmRptTrialBalDeptSet

@@ -2,7 +2,7 @@ Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.RalleNix
 Imports System.Data.SqlClient
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptVendorTransSetup
 
    Private Sub frmRptVendorTransSetup_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -4,7 +4,7 @@ Imports System.Runtime.Serialization
 Imports NorreLio.Palladium.Common.Tax
 Imports NorreLio.Palladium.Common.Settings
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 

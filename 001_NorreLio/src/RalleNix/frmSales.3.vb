@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Palladium.UI.Helper
 Imports DevExpress.XtraRichEdit
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 

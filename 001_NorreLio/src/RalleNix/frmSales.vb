@@ -15,7 +15,7 @@ Imports NorreLio.Palladium.Common.Tax
 Imports NorreLio.Palladium.Common.Settings
 #End Region
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmSalesDimensions
     Friend strDimProCode As String = String.Empty
     Friend oDimensions As LineDimensionProfile = Nothing

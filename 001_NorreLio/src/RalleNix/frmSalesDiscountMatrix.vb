@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmSalesDiscountMatrix
 
     Private Sub frmSalesDiscountMatrix_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -3,7 +3,7 @@
 Imports System.Data.SqlClient
 Imports Palladium.Common
 Imports C1.Win.C1FlexGrid
-Imports NorreLio.RalleNix.clDataConversion
+Imports NorreLio.PalladiumEnterprise.clDataConversion
 Imports NorreLio.Palladium.Common.Tax
 Imports Palladium.Entities
 Imports Palladium.ViewModels
@@ -17,7 +17,7 @@ Imports Palladium.ViewModels.HelperClasses
 
 #End Region 'Imports
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSalesQuote
     Inherits Form
 

@@ -5,7 +5,7 @@ Imports Palladium.ViewModels.AccountsReceivable
 Imports Palladium.ViewModels.HelperClasses
 Imports Palladium.ViewModels.HelperClasses.CashGuardIntegration
 Imports Palladium.ViewModels.HelperClasses.CashGuardIntegration.CashGuardAPI
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmSplitPayments
 
     Private _allocatedValue As Decimal = 0 'Value allocated thus far in the split payment

@@ -1,7 +1,7 @@
 Imports NorreLio.Palladium.Common.Settings
 Imports System.Data.SqlClient
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Public Class frmStatusTypes
     Private Sub frmStatusTypes_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 

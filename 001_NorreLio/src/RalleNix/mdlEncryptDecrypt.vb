@@ -1,7 +1,7 @@
 Imports System.Security.Cryptography
 Imports Palladium.Common.Helpers
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 Module mdlEncryptDecrypt
 
 

@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Imports DevExpress.Xpf.Grid
 Imports DevExpress.Xpf.Printing
 
-Namespace NorreLio.RalleNix
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' WPF grid for choosing webstore items, hosted in a Windows Forms form through an ElementHost;
 ''' that form is found once the grid column has loaded.

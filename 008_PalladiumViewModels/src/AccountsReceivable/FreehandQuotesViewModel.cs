@@ -5,7 +5,6 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using Palladium.Entities.AccountsReceivable;
-using Palladium.Entities.DTOs.ActiveReports;
 using NorreLio.Palladium.Common.Tax;
 using Palladium.Common;
 using Palladium.ViewModels.ReportViewer;
@@ -16,21 +15,14 @@ using System.Xml.Serialization;
 using Palladium.Common;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Entities.CommonEntity;
-using static Palladium.Common.ProgressBarCrl;
 using Palladium.Report;
 using System.Net.Http;
 using Newtonsoft.Json;
 using System.Net.Http.Headers;
 using Dispatcher = System.Windows.Threading.Dispatcher;
 using static NorreLio.Palladium.Common.Settings.mEnums;
-using static Palladium.Common.Validation;
-using static Palladium.Common.GCom;
-using static Palladium.Common.LoginCompany;
-using static Palladium.Report.GlobalFunc;
-using static Palladium.Common.GlobalFunc;
 using GrapeCity.ActiveReports.Document;
 
-using static Palladium.Common.mEnums;
 
 #endregion Namespace
 

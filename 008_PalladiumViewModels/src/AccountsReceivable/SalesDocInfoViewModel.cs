@@ -48,6 +48,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         string _collapseExpand;
 
         public string DocNumber, DocumentNumber;
+        enum DocType { InvoiceDoc, OrderDoc, QuotDoc }
         DocType _type;
 
         public RelayCommand CollapseExpandCommand { get; set; }

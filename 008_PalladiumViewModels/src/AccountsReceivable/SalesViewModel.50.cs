@@ -52,7 +52,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// Saves the sales.
         /// </summary>
         /// <returns><c>true</c> if the document was converted to a sales quote, <c>false</c> otherwise.</returns>
-        private async Task<bool> SaveSales()
+        private async Task<bool> ProcessDocument()
         {
             // Set only when the courier parcel dialog is opened. Later, it supplies the parcel
             // record that is stored after saving.

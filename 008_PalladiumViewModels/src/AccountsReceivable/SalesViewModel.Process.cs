@@ -21,11 +21,10 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// Handles confirmation of the current sales document: reserves numbers, builds one
         /// SalesHelperEntity from screen and system state, posts it through _salesDB.ProcessInvoice
-        /// and copies the returned state back onto the screen. It is async void, so callers cannot
-        /// await it or observe its failures; every exception must be caught inside, which is why
-        /// the whole body sits in an outer try that shows the error dialog.
+        /// and copies the returned state back onto the screen. Its failures are shown in the error
+        /// dialog by the outer try, so the callers that await it see none.
         /// </summary>
-        public async void Process()
+        public async System.Threading.Tasks.Task ProcessInvoice()
         {
             try
             {

@@ -80,5 +80,64 @@ namespace Palladium.ViewModels.HelperClasses
                 }
             }
         }
+            /// <summary>
+        /// Writes the report as a PDF named after the title into the export folder; for an e-mail
+        /// (isEmail) the file goes as the attachment of a mail to emailTo, else it is opened.
+        /// isEncrypt protects the file with the password of the customer named by accountNumber.
+        /// </summary>
+        public static void ExportReportToPDF(string title, object report, bool isEmail, string emailTo, string emailSubject, string accountNumber, bool isEncrypt)
+        {
+            string filePath = ExportFilePath(title, ".pdf");
+            new GrapeCity.ActiveReports.Export.Pdf.Section.PdfExport().Export(GetDocument(report), filePath);
+            if (isEncrypt)
+                EncryptPDF(filePath, accountNumber);
+            SendOrOpen(filePath, title, isEmail, emailTo, emailSubject);
+        }
+
+        /// <summary>As ExportReportToPDF, as an Excel workbook; isPageDocument: the report is an already laid out PageDocument.</summary>
+        public static void ExportReportToExcel(string title, object report, bool isEmail, string emailTo, string emailSubject, bool isPageDocument, string accountNumber, bool isEncrypt)
+        {
+            string filePath = ExportFilePath(title, ".xls");
+            GrapeCity.ActiveReports.Export.Excel.Section.XlsExport export = new GrapeCity.ActiveReports.Export.Excel.Section.XlsExport();
+            if (isEncrypt)
+                export.Security.Password = accountNumber;
+            export.Export(isPageDocument ? (GrapeCity.ActiveReports.Document.SectionDocument)report : GetDocument(report), filePath);
+            SendOrOpen(filePath, title, isEmail, emailTo, emailSubject);
+        }
+
+        /// <summary>As ExportReportToPDF, as a Word (rich text) document.</summary>
+        public static void ExportReportToWord(string title, object report, bool isEmail, string emailTo, string emailSubject, string accountNumber, bool isEncrypt)
+        {
+            string filePath = ExportFilePath(title, ".doc");
+            new GrapeCity.ActiveReports.Export.Word.Section.RtfExport().Export(GetDocument(report), filePath);
+            SendOrOpen(filePath, title, isEmail, emailTo, emailSubject);
+        }
+
+        // A section report is run first when it has no pages yet; a document is taken as it is.
+        private static GrapeCity.ActiveReports.Document.SectionDocument GetDocument(object report)
+        {
+            GrapeCity.ActiveReports.SectionReport sectionReport = report as GrapeCity.ActiveReports.SectionReport;
+            if (sectionReport != null)
+            {
+                if (sectionReport.Document.Pages.Count == 0)
+                    sectionReport.Run();
+                return sectionReport.Document;
+            }
+            GrapeCity.ActiveReports.PageReport pageReport = report as GrapeCity.ActiveReports.PageReport;
+            return pageReport != null ? pageReport.Document : (GrapeCity.ActiveReports.Document.SectionDocument)report;
+        }
+
+        private static string ExportFilePath(string title, string extension)
+        {
+            return Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(title) + extension);
+        }
+
+        private static void SendOrOpen(string filePath, string title, bool isEmail, string emailTo, string emailSubject)
+        {
+            if (isEmail)
+                new Email().SendMail(emailTo ?? "", string.IsNullOrEmpty(emailSubject) ? title : emailSubject, "", filePath);
+            else
+                System.Diagnostics.Process.Start(filePath);
+        }
     }
 }

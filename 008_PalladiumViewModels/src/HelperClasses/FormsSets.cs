@@ -21,7 +21,9 @@ namespace Palladium.ViewModels.HelperClasses
             { "POS", "col16" }, { "POSSO", "strPOSSO" }, { "POSSQ", "strPOSSQ" }, { "POSLB", "strPOSLB" },
             { "POSDE", "strPOSDE" }, { "POSMR", "strPOSMR" }, { "POSCD", "strPOSCD" }, { "POSVP", "strPOSVP" },
             { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
-            { "ReceivablesEmailCN", "col44" }, { "ReceivablesEmailRC", "col46" }, { "ReceivablesEmailST", "col49" }
+            { "ReceivablesEmailCN", "col44" }, { "ReceivablesEmailRC", "col46" }, { "ReceivablesEmailST", "col49" },
+            { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" },
+            { "WarehouseEmailPS", "col57" }, { "WarehouseEmailMF", "col58" }
         };
 
         // Document key -> printer column in tblFormsP.
@@ -29,8 +31,18 @@ namespace Palladium.ViewModels.HelperClasses
         {
             { "POS", "col14" }, { "POSSO", "strPOSSO" }, { "POSSQ", "strPOSSQ" }, { "POSLB", "strPOSLB" },
             { "POSDE", "strPOSDE" }, { "POSMR", "strPOSMR" }, { "POSCD", "strPOSCD" }, { "POSVP", "strPOSVP" },
-            { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" }
+            { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
+            { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" }
         };
+
+        // The warehouse documents (pick ticket, packing slip, manifest and their labels) and their built-in layouts.
+        private static readonly Dictionary<string, string> WarehouseDefaults = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
+        {
+            { "TK", "Ent_PickTicket" }, { "SH", "Ent_PackSlip" }, { "MS", "Ent_Manifest" },
+            { "SHLBL", "Ent_ShipLabel" }, { "MSLBL", "Ent_ContainerLabel" }
+        };
+
+        private bool _showTotalsOnDocTK;
 
         private readonly bool _globalSet;
         private readonly string _connectionString;
@@ -69,6 +81,23 @@ namespace Palladium.ViewModels.HelperClasses
         public string ReceivablesEmailRC { get { return Form("ReceivablesEmailRC"); } }
         public string ReceivablesEmailST { get { return Form("ReceivablesEmailST"); } }
 
+        // A warehouse form: this machine's, else the global one, else the built-in layout.
+        public string TKNew { get { return FormOrDefault("TK"); } }
+        public string SHNew { get { return FormOrDefault("SH"); } }
+        public string MSNew { get { return FormOrDefault("MS"); } }
+        public string SHLBLReport { get { return FormOrDefault("SHLBL"); } }
+        public string MSLBLReport { get { return FormOrDefault("MSLBL"); } }
+        public string MSDefault { get { return DefaultForm("MS"); } }
+        public bool TKShowTotalsOnDocNew { get { return _showTotalsOnDocTK; } }
+        public string WarehouseEmailPS { get { return Form("WarehouseEmailPS"); } }
+        public string WarehouseEmailMF { get { return Form("WarehouseEmailMF"); } }
+
+        public string PrinterTK { get { return Printer("TK"); } }
+        public string PrinterSH { get { return Printer("SH"); } }
+        public string PrinterMS { get { return Printer("MS"); } }
+        public string PrinterSHLBL { get { return Printer("SHLBL"); } }
+        public string PrinterMSLBL { get { return Printer("MSLBL"); } }
+
         public string PrinterPOS { get { return Printer("POS"); } }
         public string PrinterPOSSO { get { return Printer("POSSO"); } }
         public string PrinterPOSSQ { get { return Printer("POSSQ"); } }
@@ -93,6 +122,41 @@ namespace Palladium.ViewModels.HelperClasses
         public async Task FetchPOSReportsPath(string pTransType)
         {
             Fetch(FormColumns.Keys.Where(key => key.StartsWith(pTransType, StringComparison.OrdinalIgnoreCase)).ToList());
+        }
+
+        /// <summary>
+        /// Reads the warehouse documents' forms, printers and e-mail texts. The pick ticket shows
+        /// totals as the tier that supplies its form says; with no form set either tier's flag will do.
+        /// </summary>
+        public async Task LoadDataDocuments()
+        {
+            Fetch(WarehouseDefaults.Keys.Concat(new[] { "WarehouseEmailPS", "WarehouseEmailMF" }).ToList());
+            string connectionString = string.IsNullOrEmpty(_connectionString) ? new BaseViewModelDB().GetConnectionString() : _connectionString;
+            using (SqlConnection connection = new SqlConnection(connectionString))
+            {
+                connection.Open();
+                Dictionary<string, object> globalRow = ReadRow(connection, "SELECT * FROM tblForms WHERE bitGlobal = 1");
+                Dictionary<string, object> localRow = _globalSet ? null : ReadRow(connection, "SELECT * FROM tblForms WHERE bitGlobal = 0 AND strMachine = @SQMachName");
+                bool localTotals = Value(localRow, "bitShowTotalsOnDocTK") == bool.TrueString;
+                bool globalTotals = Value(globalRow, "bitShowTotalsOnDocTK") == bool.TrueString;
+                if (Value(localRow, "strTK").Length > 0)
+                    _showTotalsOnDocTK = localTotals;
+                else if (Value(globalRow, "strTK").Length > 0)
+                    _showTotalsOnDocTK = globalTotals;
+                else
+                    _showTotalsOnDocTK = localTotals || globalTotals;
+            }
+        }
+
+        private string FormOrDefault(string pKey)
+        {
+            string form = Form(pKey);
+            return form.Length > 0 ? form : DefaultForm(pKey);
+        }
+
+        private static string DefaultForm(string pKey)
+        {
+            return System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Forms", WarehouseDefaults[pKey] + ".rdlx");
         }
 
         private string Form(string pKey)

@@ -1,5 +1,5 @@
 // InvalidUserOperationException, SMSGatewayException, NoDataFoundException, MailMailServerException,
-// MailOutlookException and ImportArgumentException stand in both Palladium.Common.Helpers and
+// MailOutlookException, ImportArgumentException, InventoryNotFoundException and CentersAllocationException stand in both Palladium.Common.Helpers and
 // NorreLio.Palladium.Common.Settings (the Helpers ones derive from the Settings ones); files that import
 // both namespaces mean the Helpers ones.
 global using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
@@ -8,6 +8,8 @@ global using NoDataFoundException = Palladium.Common.Helpers.NoDataFoundExceptio
 global using MailMailServerException = Palladium.Common.Helpers.MailMailServerException;
 global using MailOutlookException = Palladium.Common.Helpers.MailOutlookException;
 global using ImportArgumentException = Palladium.Common.Helpers.ImportArgumentException;
+global using InventoryNotFoundException = Palladium.Common.Helpers.InventoryNotFoundException;
+global using CentersAllocationException = Palladium.Common.Helpers.CentersAllocationException;
 // Files that import Palladium.Common name the settings library's modules as Settings.mSysVariables and the
 // like: that is the namespace declared as NorreLio.Palladium.Common.Settings.
 global using Settings = NorreLio.Palladium.Common.Settings;

@@ -42,7 +42,7 @@ namespace Palladium.ViewModels.HelperClasses
             }
             catch (Exception ex)
             {
-                ErrorDialog.ShowDialog(ex, isBelowSaveButton: false);
+                ErrorDialog.ShowDialog(ex);
                 return false;
             }
         }

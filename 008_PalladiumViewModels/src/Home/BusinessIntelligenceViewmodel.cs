@@ -836,13 +836,13 @@ namespace Palladium.ViewModels.Home
                 IsPreviousVisible = true;
                 // Previous is hidden when the SrNo of the first custom cube equals the selected
                 // cube's position in BIListCopy.
-                if (BIListCopy.Where(x => x.CustomView).Select(X => X.SrNo).FirstOrDefault() == BIListCopy.FindIndex(x => x.ViewName == SelectedBI.ViewName))
+                if (BIListCopy.Where(x => x.CustomView).Select(X => X.SrNo).FirstOrDefault() == BIListCopy.ToList().FindIndex(x => x.ViewName == SelectedBI.ViewName))
                 {
                     IsPreviousVisible = false;
                 }
                 // Next is hidden when the selected cube is the last entry. For example, with 5
                 // entries and the selection at index 4, 4 + 1 == 5.
-                if (BIListCopy.FindIndex(x => x.ViewName == SelectedBI.ViewName) + 1 == BIListCopy.Count)
+                if (BIListCopy.ToList().FindIndex(x => x.ViewName == SelectedBI.ViewName) + 1 == BIListCopy.Count)
                 {
                     IsNextVisible = false;
                 }
@@ -879,7 +879,7 @@ namespace Palladium.ViewModels.Home
             try
             {
                 OKCancelClick(true);
-                int index = BIListCopy.FindIndex(x => x.ViewName == SelectedBI.ViewName);
+                int index = BIListCopy.ToList().FindIndex(x => x.ViewName == SelectedBI.ViewName);
                 // Moving past either end of the list throws. The error is caught below.
                 SelectedBI = BIListCopy[index + 1];
                 // Only custom cubes reopen the editor. Landing on a standard cube just selects it.
@@ -899,7 +899,7 @@ namespace Palladium.ViewModels.Home
             try
             {
                 OKCancelClick(true);
-                int index = BIListCopy.FindIndex(x => x.ViewName == SelectedBI.ViewName);
+                int index = BIListCopy.ToList().FindIndex(x => x.ViewName == SelectedBI.ViewName);
                 SelectedBI = BIListCopy[index - 1];
                 if (SelectedBI.CustomView)
                 {

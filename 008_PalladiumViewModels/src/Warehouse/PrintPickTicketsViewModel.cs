@@ -31,6 +31,17 @@ namespace Palladium.ViewModels.Warehouse
 {
     public class PrintPickTicketsViewModel : BaseViewModel
     {
+        // What the pick tickets are grouped by; its position is the report's Opt parameter.
+        private enum PrintPickTicketFilter
+        {
+            [System.ComponentModel.Description("Issue List")]
+            IssueList = 0,
+            [System.ComponentModel.Description("Delivery Method")]
+            DeliveryMethod = 1,
+            [System.ComponentModel.Description("None")]
+            None = 2
+        }
+
         #region Fields
         private bool _isSuspendRefresh;
         private bool _isFormLoad;

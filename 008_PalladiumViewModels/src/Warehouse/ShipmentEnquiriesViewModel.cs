@@ -20,6 +20,7 @@ namespace Palladium.ViewModels.Warehouse
     using Palladium.Common;
 
     using Palladium.Common.Helpers;
+    using UserPrivilegeException = NorreLio.Palladium.Common.Settings.UserPrivilegeException;
     using Palladium.Common.Shared;
 
     /// <summary>

@@ -33,7 +33,6 @@ using Newtonsoft.Json;
 using DevExpress.Xpf.PivotGrid.QueryMode;
 using DevExpress.XtraRichEdit.Commands;
 using System.Transactions;
-using clCust = Palladium.DataAccess.Repository.AccountsReceivable.CustomersDB;
 
 namespace Palladium.ViewModels.Workshop
 {

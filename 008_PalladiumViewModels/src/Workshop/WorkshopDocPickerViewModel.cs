@@ -1,5 +1,4 @@
 using GalaSoft.MvvmLight.Command;
-using Palladium.BusinessService.Common.Helpers;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using Palladium.Common.Shared;

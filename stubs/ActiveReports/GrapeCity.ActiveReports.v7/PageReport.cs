@@ -20,6 +20,13 @@ namespace GrapeCity.ActiveReports
     {
         private readonly XDocument _xml;
 
+        /// <summary>An empty report: a layout with no data sources and no items.</summary>
+        public PageReport()
+        {
+            _xml = new XDocument(new XElement("Report"));
+            Report = new Report(_xml);
+        }
+
         public PageReport(FileInfo file)
         {
             if (file == null) throw new ArgumentNullException(nameof(file));

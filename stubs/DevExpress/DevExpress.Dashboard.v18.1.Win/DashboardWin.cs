@@ -58,6 +58,9 @@ namespace DevExpress.DashboardWin
     }
     public delegate void DashboardClosingEventHandler(object sender, DashboardClosingEventArgs e);
 
+    public delegate void DashboardConfigureDataConnectionEventHandler(object sender, DashboardConfigureDataConnectionEventArgs e);
+    public delegate void CustomPaletteEventHandler(object sender, CustomPaletteEventArgs e);
+
     /// <summary>Holds a dashboard and raises its events; the items themselves are not drawn.</summary>
     public class DashboardViewer : UserControl, ISupportInitialize
     {

@@ -23,7 +23,7 @@ namespace Palladium.Tests.Repository
         public async Task TenderTypeIsAddedOnceCountsItsPaymentsAndLeavesTheDrawersWhenDeleted()
         {
             var db = new TenderTypesDB();
-            await db.AddTenderType(new TenderTypesEntity { Name = "Voucher", Description = "Gift voucher", DisplayOrder = "7", IsSalesInvoice = true });
+            await db.AddTenderType(new TenderTypesEntity { Name = "Voucher", Description = "Gift voucher", DisplayOrder = 7, IsSalesInvoice = true });
             await Assert.ThrowsAsync<InvalidOperationException>(() => db.AddTenderType(new TenderTypesEntity { Name = "Voucher" }));
             using (var cn = new SqlConnection(_cnnString))
             using (var cmd = new SqlCommand("INSERT INTO tblCustPay (lngCustPayID, strPaidBy, decAmount) VALUES (1, 'Voucher', 10); INSERT INTO tblPOSDrTenderTypes (strDrawerName, strTenderTypeName, bitUsed) VALUES ('TILL1', 'Voucher', 1)", cn))

@@ -979,6 +979,9 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [intCapexBudgetForDept] AS (CAST(0 AS int)),
     [intSalesAccrualProcess] AS ([intAccrualProcess]),
     [intWHOverPicking] AS (CAST(0 AS int)),
+    -- Whether shipments are made from sales orders (1) rather than invoices (0): 008's shipment
+    -- form reads it with the company options (CoOptEntity.WHShipmentsFromSO); nothing sets it.
+    [intWHShipmentsFromSO] AS (CAST(0 AS int)),
     [strClientID] AS (CAST(NULL AS nvarchar(255))),
     [strClientSecret] AS (CAST(NULL AS nvarchar(255)))
 )
@@ -1125,6 +1128,10 @@ CREATE TABLE [dbo].[tblJournal] (
     [intModule] int NULL,
     [strComment] nvarchar(max) NULL,
     [strSource] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    [strCuVeGeInID] nvarchar(100) NULL,
+    [intPayType] int NULL,
     CONSTRAINT [PK_tblJournal] PRIMARY KEY ([lngJourID])
 )
 GO
@@ -1138,20 +1145,26 @@ CREATE TABLE [dbo].[tblJournalLY] (
     [intModule] int NULL,
     [strComment] nvarchar(max) NULL,
     [strSource] nvarchar(100) NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    [strCuVeGeInID] nvarchar(100) NULL,
+    [intPayType] int NULL,
     CONSTRAINT [PK_tblJournalLY] PRIMARY KEY ([lngJourID])
 )
 GO
 
 CREATE TABLE [dbo].[tblJournalHist] (
-    [lngJourID] bigint NOT NULL,
-    [bitIstobeReversed] bit NULL DEFAULT 0,
-    [dteJournalDate] datetime NULL,
-    [dteReverseDate] datetime NULL,
-    [intEntryType] int NULL,
-    [intModule] int NULL,
-    [strComment] nvarchar(max) NULL,
-    [strSource] nvarchar(100) NULL,
     [uidYearID] uniqueidentifier NULL,
+    [lngJourID] bigint NOT NULL,
+    [strUserName] nvarchar(255) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
+    [intModule] int NULL,
+    [intEntryType] int NULL,
+    [strSource] nvarchar(100) NULL,
+    [strComment] nvarchar(max) NULL,
+    [strCuVeGeInID] nvarchar(100) NULL,
+    [intPayType] int NULL,
     CONSTRAINT [PK_tblJournalHist] PRIMARY KEY ([lngJourID])
 )
 GO
@@ -2748,19 +2761,39 @@ CREATE TABLE [dbo].[tblAccountsDeptBLY] (
 GO
 
 CREATE TABLE [dbo].[tblAccountsDeptHist] (
-    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
     [uidYearID] uniqueidentifier NULL,
     [intGLNumber] nvarchar(50) NULL,
     [intDept] int NULL,
-    [strAcctDept] nvarchar(100) NULL
+    [strAcctDept] nvarchar(100) NULL,
+    [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalance] decimal(19,4) NULL DEFAULT 0,
+    [bitBudget] bit NULL DEFAULT 0,
+    [bitUsed] bit NULL DEFAULT 0,
+    [bitUsedLY] bit NULL DEFAULT 0,
+    [decOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalanceF] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
 CREATE TABLE [dbo].[tblAccountsDeptLY] (
     [intGLNumber] nvarchar(50) NULL,
     [intDept] int NULL,
+    [strAcctDept] nvarchar(100) NULL,
     [decOpenBalance] decimal(19,4) NULL DEFAULT 0,
-    [strAcctDept] nvarchar(100) NULL
+    [decBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalance] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalance] decimal(19,4) NULL DEFAULT 0,
+    [bitBudget] bit NULL DEFAULT 0,
+    [bitUsed] bit NULL DEFAULT 0,
+    [bitUsedLY] bit NULL DEFAULT 0,
+    [decOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYOpenBalanceF] decimal(19,4) NULL DEFAULT 0,
+    [decLYEndBalanceF] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -3108,10 +3141,10 @@ CREATE TABLE [dbo].[tblCenterEnt] (
 GO
 
 CREATE TABLE [dbo].[tblCenterEntLY] (
-    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [uidCenterID] uniqueidentifier NULL,
     [lngJourID] bigint NULL,
     [intLineNum] int NULL,
-    [uidCenterID] uniqueidentifier NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
     [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
     [strComment] nvarchar(max) NULL
@@ -3151,11 +3184,23 @@ CREATE TABLE [dbo].[tblCenters] (
     [decPeriod12E] decimal(19,4) NULL DEFAULT 0,
     [bitBudgetR] bit NULL DEFAULT 0,
     [bitBudgetE] bit NULL DEFAULT 0,
-    [bitInactive] bit NULL DEFAULT 0
+    [bitInactive] bit NULL DEFAULT 0,
+    [decOpenBalanceR] decimal(19,4) NULL DEFAULT 0,
+    [decOpenBalanceE] decimal(19,4) NULL DEFAULT 0,
+    [decBudProfit] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
 CREATE TABLE [dbo].[tblCentersLY] (
+    [strLvl1] nvarchar(100) NULL,
+    [strLvl2] nvarchar(100) NULL,
+    [strLvl3] nvarchar(100) NULL,
+    [strLvl4] nvarchar(100) NULL,
+    [strLvl5] nvarchar(100) NULL,
+    [decOpenBalanceR] decimal(19,4) NULL DEFAULT 0,
+    [decOpenBalanceE] decimal(19,4) NULL DEFAULT 0,
+    [decBudProfit] decimal(19,4) NULL DEFAULT 0,
+    [bitBudgetR] bit NULL DEFAULT 0,
     [decPeriod1R] decimal(19,4) NULL DEFAULT 0,
     [decPeriod2R] decimal(19,4) NULL DEFAULT 0,
     [decPeriod3R] decimal(19,4) NULL DEFAULT 0,
@@ -3168,6 +3213,7 @@ CREATE TABLE [dbo].[tblCentersLY] (
     [decPeriod10R] decimal(19,4) NULL DEFAULT 0,
     [decPeriod11R] decimal(19,4) NULL DEFAULT 0,
     [decPeriod12R] decimal(19,4) NULL DEFAULT 0,
+    [bitBudgetE] bit NULL DEFAULT 0,
     [decPeriod1E] decimal(19,4) NULL DEFAULT 0,
     [decPeriod2E] decimal(19,4) NULL DEFAULT 0,
     [decPeriod3E] decimal(19,4) NULL DEFAULT 0,
@@ -3180,15 +3226,8 @@ CREATE TABLE [dbo].[tblCentersLY] (
     [decPeriod10E] decimal(19,4) NULL DEFAULT 0,
     [decPeriod11E] decimal(19,4) NULL DEFAULT 0,
     [decPeriod12E] decimal(19,4) NULL DEFAULT 0,
-    [bitBudgetR] bit NULL DEFAULT 0,
-    [bitBudgetE] bit NULL DEFAULT 0,
-    [uidCenterID] uniqueidentifier NULL,
-    [strLvl1] nvarchar(100) NULL,
-    [strLvl2] nvarchar(100) NULL,
-    [strLvl3] nvarchar(100) NULL,
-    [strLvl4] nvarchar(100) NULL,
-    [strLvl5] nvarchar(100) NULL,
-    [bitInactive] bit NULL DEFAULT 0
+    [bitInactive] bit NULL DEFAULT 0,
+    [uidCenterID] uniqueidentifier NULL
 )
 GO
 
@@ -3353,29 +3392,29 @@ GO
 
 CREATE TABLE [dbo].[tblContractBillDT] (
     [strContDocID] nvarchar(100) NULL,
-    [intLineNo] nvarchar(100) NULL,
+    [intLineNo] int NULL,
     [strPartNumber] nvarchar(100) NULL,
     [strLocation] nvarchar(100) NULL,
     [strPartDesc] nvarchar(255) NULL,
-    [decQty] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
     [strUnit] nvarchar(100) NULL,
-    [intType] nvarchar(100) NULL,
-    [decPrice] nvarchar(100) NULL,
-    [decLineTot] nvarchar(100) NULL,
-    [decLineTaxAmt] nvarchar(100) NULL,
+    [intType] int NULL,
+    [decPrice] decimal(19,4) NULL DEFAULT 0,
+    [decLineTot] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
     [strSalesName] nvarchar(255) NULL,
     [strTaxCode] nvarchar(100) NULL,
     [strCurrency] nvarchar(100) NULL,
-    [bitIsForeign] nvarchar(100) NULL,
-    [decLineDiscPerc] nvarchar(100) NULL,
-    [decLineDiscAmt] nvarchar(100) NULL,
-    [decLineDiscAmtF] nvarchar(100) NULL,
-    [bitDiscountTax] nvarchar(100) NULL,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitDiscountTax] bit NULL DEFAULT 0,
     [strContBillType] nvarchar(100) NULL,
-    [blnAllowAnnualIncrease] nvarchar(100) NULL,
-    [intContractPriceIncrease] nvarchar(100) NULL,
+    [blnAllowAnnualIncrease] bit NULL DEFAULT 0,
+    [intContractPriceIncrease] int NULL,
     [col23] nvarchar(255) NULL,
-    [dtpSetUpDate] nvarchar(100) NULL,
+    [dtpSetUpDate] datetime NULL,
     [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
     [intBillingMethod] int NULL,
     [bitDelCost] bit NULL DEFAULT 0,
@@ -3385,7 +3424,17 @@ CREATE TABLE [dbo].[tblContractBillDT] (
     [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
     [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
     [strBillingFrequncy] nvarchar(100) NULL,
-    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decStockQty] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL,
+    [uidTransactionFieldID] uniqueidentifier NULL,
+    [dtpActivationDate] datetime NULL,
+    [dtpTerminationDate] datetime NULL,
+    [dtpExpirationDate] datetime NULL,
+    [dtpBillingSchduleStart] datetime NULL,
+    [dtpLastBillDate] datetime NULL,
+    [dtpNextBillDate] datetime NULL,
+    [dtpNextInvoiceDate] datetime NULL
 )
 GO
 
@@ -3406,7 +3455,7 @@ CREATE TABLE [dbo].[tblCubes] (
     [strCubeName] nvarchar(255) NULL,
     [bitCustomCube] bit NULL DEFAULT 0,
     [strViewName] nvarchar(255) NULL,
-    [strViewDefinition] nvarchar(100) NULL,
+    [strViewDefinition] nvarchar(max) NULL,
     [blnIsAvailable] bit NULL DEFAULT 0
 )
 GO
@@ -3853,9 +3902,10 @@ CREATE TABLE [dbo].[tblDepreciationHistoryTracking] (
 GO
 
 CREATE TABLE [dbo].[tblDiscountMatrix] (
-    [decDiscount] decimal(19,4) NULL DEFAULT 0,
     [strCustCategory] nvarchar(100) NULL,
-    [strInvCategory] nvarchar(100) NULL
+    [strInvCategory] nvarchar(100) NULL,
+    [decDiscount] decimal(19,4) NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
 )
 GO
 
@@ -5411,23 +5461,24 @@ CREATE TABLE [dbo].[tblJournalEnt] (
 GO
 
 CREATE TABLE [dbo].[tblJournalEntHist] (
-    [strComment] nvarchar(max) NULL,
+    [uidYearID] uniqueidentifier NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [lngJourID] bigint NULL,
+    [intGLNumber] nvarchar(50) NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
     [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
     [decDebitsF] decimal(19,4) NULL DEFAULT 0,
     [decCreditsF] decimal(19,4) NULL DEFAULT 0,
-    [lngJourID] bigint NULL,
     [intLineNum] int NULL,
+    [strComment] nvarchar(max) NULL,
     [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0,
-    [intGLNumber] nvarchar(50) NULL,
-    [decAmount] decimal(19,4) NULL DEFAULT 0,
-    [uidYearID] uniqueidentifier NULL,
+    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
     [intDept] int NULL,
     [strFormula] nvarchar(100) NULL,
-    [decAmountF] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0
+    [bitForeignAcct] bit NULL DEFAULT 0
 )
 GO
 
@@ -5435,19 +5486,19 @@ CREATE TABLE [dbo].[tblJournalEntLY] (
     [decAmount] decimal(19,4) NULL DEFAULT 0,
     [lngJourID] bigint NULL,
     [intGLNumber] nvarchar(50) NULL,
-    [intLineNum] int NULL,
-    [strComment] nvarchar(max) NULL,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
     [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
     [decDebitsF] decimal(19,4) NULL DEFAULT 0,
     [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [intLineNum] int NULL,
+    [strComment] nvarchar(max) NULL,
     [decAllocatedAmtToDate] decimal(19,4) NULL DEFAULT 0,
+    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
     [intDept] int NULL,
     [strFormula] nvarchar(100) NULL,
-    [decAmountF] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [decUnAllocatedAmt] decimal(19,4) NULL DEFAULT 0,
     [bitForeignAcct] bit NULL DEFAULT 0
 )
 GO
@@ -7087,9 +7138,8 @@ GO
 CREATE TABLE [dbo].[tblOrdersDocP_POApprovals] (
     [strOrdPDocID] nvarchar(100) NULL,
     [strSelectedApproverUserName] nvarchar(255) NULL,
-    [col3] nvarchar(255) NULL,
-    [intGroupId] int NULL,
-    [numPOApprovalStatus] nvarchar(100) NULL
+    [numPOApprovalStatus] int NULL,
+    [intGroupId] int NULL
 )
 GO
 
@@ -7168,14 +7218,33 @@ CREATE TABLE [dbo].[tblPickTickets] (
 GO
 
 CREATE TABLE [dbo].[tblPickTicketsDT] (
+    [strPkTkDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strPartNumber] nvarchar(100) NULL,
-    [strPkTkDocID] nvarchar(100) NULL,
-    [decQty] decimal(19,4) NULL DEFAULT 0,
     [strLocation] nvarchar(100) NULL,
     [strPartDesc] nvarchar(255) NULL,
-    [strUnit] nvarchar(100) NULL,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
     [decQtyPicked] decimal(19,4) NULL DEFAULT 0,
+    [strUnit] nvarchar(100) NULL,
+    [intType] tinyint NULL,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
     [strBinLoc] nvarchar(100) NULL
 )
 GO
@@ -8107,9 +8176,8 @@ CREATE TABLE [dbo].[tblUsersCubeViews] (
     [strUserName] nvarchar(255) NULL,
     [strCubeName] nvarchar(255) NULL,
     [strViewName] nvarchar(255) NULL,
-    [blnIsActive] bit NULL DEFAULT 0,
-    [strViewDefinition] nvarchar(100) NULL,
-    [blnIsAvailable] bit NULL DEFAULT 0
+    [blnIsAvailable] bit NULL DEFAULT 0,
+    [strViewDefinition] nvarchar(max) NULL
 )
 GO
 
@@ -23054,4 +23122,179 @@ CREATE TABLE [dbo].[tblWmsImport] (
     [strFileName] nvarchar(255) NOT NULL PRIMARY KEY,
     [imgFile] varbinary(max) NULL
 )
+GO
+
+-- Workshop (012 CreateQuotationService): the last workshop quote, process job, invoice job and
+-- inventory requisition numbers beside the serviceable item number, and the kept revisions of
+-- the workshop documents (header and lines as they were, numbered by RevisionNumber).
+ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngWQNumber] bigint NULL
+GO
+ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngPJBNumber] bigint NULL
+GO
+ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngIJBNumber] bigint NULL
+GO
+ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngIRNumber] bigint NULL
+GO
+
+CREATE TABLE [dbo].[tblWSProcessDocREV] (
+    [ProcessDocID] nvarchar(255) NULL,
+    [Dept] int NULL,
+    [SalesName] nvarchar(255) NULL,
+    [RequiredDate] datetime NULL,
+    [DelMethodCode] nvarchar(255) NULL,
+    [StatusTypeCode] nvarchar(255) NULL,
+    [OwnerCode] nvarchar(255) NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [Technician] nvarchar(255) NULL,
+    [DocumentDate] datetime NULL,
+    [DiscPerc] decimal(19,4) NULL,
+    [ReferenceNumber] nvarchar(255) NULL,
+    [Notes] nvarchar(max) NULL,
+    [ServiceableItemCode] nvarchar(255) NULL,
+    [Total] decimal(19,4) NULL,
+    [AddInfo] nvarchar(max) NULL,
+    [SubTotal] decimal(19,4) NULL,
+    [DiscAmt] decimal(19,4) NULL,
+    [VAT] decimal(19,4) NULL,
+    [DeliveryCost] decimal(19,4) NULL,
+    [SubTotalF] decimal(19,4) NULL,
+    [DiscAmtF] decimal(19,4) NULL,
+    [VATF] decimal(19,4) NULL,
+    [TotalF] decimal(19,4) NULL,
+    [Exchange] decimal(19,4) NULL,
+    [DeliveryCostF] decimal(19,4) NULL,
+    [IsInternalAsset] bit NULL DEFAULT 0,
+    [IsForeign] bit NULL DEFAULT 0,
+    [TotalWeight] decimal(19,4) NULL,
+    [TotalVolWeight] decimal(19,4) NULL,
+    [ServiceableItemName] nvarchar(255) NULL,
+    [Term] nvarchar(255) NULL,
+    [JobTemplateID] bigint NULL,
+    [QuoteDocID] nvarchar(255) NULL,
+    [Cleared] bit NULL DEFAULT 0,
+    [AssetNumber] nvarchar(255) NULL,
+    [AssetServiceCostAccount] nvarchar(255) NULL,
+    [SystemDate] datetime NULL,
+    [Currency] nvarchar(255) NULL,
+    [InventoryTotal] decimal(19,4) NULL,
+    [LabourTotal] decimal(19,4) NULL,
+    [BuyOutsTotal] decimal(19,4) NULL,
+    [RecoveryTotal] decimal(19,4) NULL,
+    [VATNo] nvarchar(255) NULL,
+    [ShipTo] nvarchar(255) NULL,
+    [UserName] nvarchar(255) NULL,
+    [JournalDate] datetime NULL,
+    [DocType] int NULL,
+    [InventoryTotalF] decimal(19,4) NULL,
+    [LabourTotalF] decimal(19,4) NULL,
+    [BuyOutsTotalF] decimal(19,4) NULL,
+    [RecoveryTotalF] decimal(19,4) NULL,
+    [Printed] bit NULL DEFAULT 0,
+    [Emailed] bit NULL DEFAULT 0,
+    [RevisionNumber] int NULL,
+    [SubFormated] nvarchar(255) NULL,
+    [VATFormatted] nvarchar(255) NULL,
+    [TotFormatted] nvarchar(255) NULL,
+    [DiscFormatted] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedDate] datetime NULL,
+    [CreatedBy] nvarchar(255) NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [StartTime] datetime NULL,
+    [EndTime] datetime NULL,
+    [Subject] nvarchar(255) NULL,
+    [Location] nvarchar(255) NULL,
+    [TemplateCode] nvarchar(255) NULL,
+    [JobStatus] int NULL,
+    [LPO] nvarchar(255) NULL,
+    [JobTemplateCode] nvarchar(255) NULL,
+    [JobStatusType] int NULL,
+    [RevisionDate] datetime NULL,
+    [Module] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblWSProcessDocREVDT] (
+    [AutoBuildLRC] decimal(19,4) NULL,
+    [TaxCode] nvarchar(255) NULL,
+    [JobQty] decimal(19,4) NULL,
+    [PartNumber] nvarchar(255) NULL,
+    [QuotedQty] decimal(19,4) NULL,
+    [PriceEaInc] decimal(19,4) NULL,
+    [AutoBuildMALocDef] decimal(19,4) NULL,
+    [AutoBuildMALocation] decimal(19,4) NULL,
+    [AutoBuildMAMain] decimal(19,4) NULL,
+    [SellFromStock] decimal(19,4) NULL,
+    [LineNo] int NULL,
+    [EaIncTaxF] decimal(19,4) NULL,
+    [LineTaxAmt] decimal(19,4) NULL,
+    [SalesName] nvarchar(255) NULL,
+    [PartDesc] nvarchar(255) NULL,
+    [LineTaxAmtF] decimal(19,4) NULL,
+    [TaxObj] nvarchar(255) NULL,
+    [BillingMethod] int NULL,
+    [TransactionFieldID] int NULL,
+    [LineTotInc] decimal(19,4) NULL,
+    [ItemType] int NULL,
+    [LineDiscPerc] decimal(19,4) NULL,
+    [Location] nvarchar(255) NULL,
+    [IsDelCost] bit NULL DEFAULT 0,
+    [IsInvSerialType] bit NULL DEFAULT 0,
+    [LineDiscAmt] decimal(19,4) NULL,
+    [StandardCost] decimal(19,4) NULL,
+    [Unit] nvarchar(255) NULL,
+    [LineDiscAmtF] decimal(19,4) NULL,
+    [BinId] nvarchar(255) NULL,
+    [BinCode] nvarchar(255) NULL,
+    [TotIncTaxF] decimal(19,4) NULL,
+    [IsDiscountTax] bit NULL DEFAULT 0,
+    [StockQtyRemain] decimal(19,4) NULL,
+    [PartExtendedDesc] nvarchar(255) NULL,
+    [BuyoutCost] decimal(19,4) NULL,
+    [ItemWeight] decimal(19,4) NULL,
+    [VolumetricWeight] decimal(19,4) NULL,
+    [AutoBuildSC] decimal(19,4) NULL,
+    [IsAutoBuildSameLoc] bit NULL DEFAULT 0,
+    [PriceEaExc] decimal(19,4) NULL,
+    [QtyRemaining] decimal(19,4) NULL,
+    [LineTotExc] decimal(19,4) NULL,
+    [PriceEaExcF] decimal(19,4) NULL,
+    [LineTotExcF] decimal(19,4) NULL,
+    [UnitOfMeasure] nvarchar(255) NULL,
+    [GPCalc] decimal(19,4) NULL,
+    [ProcessDocID] nvarchar(255) NULL,
+    [LastPPUnit] decimal(19,4) NULL,
+    [ProcessDocDTID] int NULL,
+    [IsAutoBuild] bit NULL DEFAULT 0,
+    [StockQty] decimal(19,4) NULL,
+    [ProjNumber] nvarchar(255) NULL,
+    [UsedQty] decimal(19,4) NULL,
+    [QtyFromReqvisition] decimal(19,4) NULL,
+    [Currency] nvarchar(255) NULL,
+    [IsForeign] bit NULL DEFAULT 0,
+    [StockUnit] nvarchar(255) NULL,
+    [CreatedDate] datetime NULL,
+    [UpdatedDate] datetime NULL,
+    [CreatedBy] nvarchar(255) NULL,
+    [UpdatedBy] nvarchar(255) NULL,
+    [BinLocation] nvarchar(255) NULL,
+    [InvoicedQty] decimal(19,4) NULL,
+    [DocLineNumber] nvarchar(255) NULL,
+    [EntID] int NULL,
+    [Qty] decimal(19,4) NULL,
+    [RevisionNumber] int NULL
+)
+GO
+
+
+-- Columns the documents-awaiting-approval lists read (001's ClPODocsForPOApproval): who a
+-- purchase requisition is bought from and its notes, an inventory requisition's entry date and
+-- total, an approval group's id, a pending journal's date and comment.
+ALTER TABLE [dbo].[tblOrderDocP] ADD [strBoughtFrom] nvarchar(255) NULL, [strAddInfo] nvarchar(max) NULL
+GO
+ALTER TABLE [dbo].[tblInvIntReqDoc] ADD [dteSystemDate] datetime NULL, [decTotal] decimal(19,4) NULL DEFAULT 0
+GO
+ALTER TABLE [dbo].[tblPQApprovalsGroup] ADD [ID] int NULL
+GO
+ALTER TABLE [dbo].[tblJournalEntryDocApprovalPending] ADD [dteJournalDate] datetime NULL, [strComment] nvarchar(max) NULL
 GO

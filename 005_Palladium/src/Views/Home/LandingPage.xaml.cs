@@ -413,37 +413,37 @@ namespace Palladium.Views.Home
                 switch (mainForm)
                 {
                     case MainForm.GeneralLedger:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.GeneralLedger.GeneralLedger());
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.GeneralLedger());
                         break;
                     case MainForm.AccountsPayable:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.AccountsPayable.AccountsPayable(IsMainForm.Yes));
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.AccountsPayable(IsMainForm.Yes));
                         break;
                     case MainForm.AccountReceivable:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.AccountsReceivable.AccountsReceivable(IsMainForm.Yes));
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.AccountsReceivable(IsMainForm.Yes));
                         break;
                     case MainForm.Inventory:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.Inventory.Inventory(IsMainForm.Yes));
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.Inventory(IsMainForm.Yes));
                         break;
                     case MainForm.Warehouse:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.Warehouse.Warehouse(IsMainForm.Yes));
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.Warehouse(IsMainForm.Yes));
                         break;
                     case MainForm.Manufacturing:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.Manufacturing.Manufacturing());
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.Manufacturing());
                         break;
                     case MainForm.Workshop:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.Workshop.Workshop());
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.Workshop());
                         break;
                     case MainForm.PointofSale:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.PointOfSale.PointofSale());
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.PointofSale());
                         break;
                     case MainForm.Business:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.Business.Business(IsMainForm.Yes));
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.Business(IsMainForm.Yes));
                         break;
                     case MainForm.SMS:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.SMS.SMS());
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.SMS());
                         break;
                     case MainForm.FixedAssets:
-                        this.grdModuleForm.Children.Add(new Palladium.Views.FixedAssets.FixedAssets());
+                        this.grdModuleForm.Children.Add(new Palladium.Views.Home.FixedAssets());
                         break;
                     case MainForm.Summary:
                         this.grdModuleForm.Children.Add(new MainSummary());
@@ -509,7 +509,7 @@ namespace Palladium.Views.Home
                 {
                     var result = MessageBox.Show(SystemVariables.ExclusiveMode, SystemVariables.ApplicationProductName, MessageBoxButton.YesNoCancel, MessageBoxImage.Question);
                     if(result == MessageBoxResult.Yes)
-                        this._landingPageViewModel.ToggleExclusiveMode(IsEnable: false);
+                        this._landingPageViewModel.ToggleExclusiveMode(askUser: false);
                     else if(result==MessageBoxResult.Cancel)
                     {
                         e.Cancel=true;
@@ -786,8 +786,8 @@ namespace Palladium.Views.Home
                     return;
 
                 vbFormHost.Visibility = Visibility.Hidden;
-                // createNewTab makes the main dashboard start with a new tab.
-                var mainsectiondashboard = new DashboardViews("Main Dashboard",createNewTab: true);
+                // createNewDashboard makes the main dashboard start with a new tab.
+                var mainsectiondashboard = new DashboardViews("Main Dashboard",createNewDashboard: true);
                 mainsectiondashboard.Show();
             }
             catch (Exception ex)

@@ -81,7 +81,7 @@ namespace Palladium.Tests.Repository.AccountsReceivable
         public async Task SaleOfAnUnknownItemOrWithoutARevenueAccountKeepsNothing()
         {
             var db = new SalesDB();
-            await Assert.ThrowsAsync<InventoryNotFoundException>(() => db.ProcessInvoice(Sale(ARSalesType.Invoice, "INV2", "NOSUCH")));
+            await Assert.ThrowsAsync<Palladium.Common.Helpers.InventoryNotFoundException>(() => db.ProcessInvoice(Sale(ARSalesType.Invoice, "INV2", "NOSUCH")));
             using (var cn = new SqlConnection(_cnnString))
             using (var cmd = new SqlCommand("UPDATE tblInv SET intGLRevenue = NULL", cn)) { cn.Open(); cmd.ExecuteNonQuery(); }
             await Assert.ThrowsAsync<AccountNotFoundException>(() => db.ProcessInvoice(Sale(ARSalesType.Invoice, "INV2")));

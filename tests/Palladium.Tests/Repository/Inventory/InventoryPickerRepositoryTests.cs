@@ -51,7 +51,7 @@ namespace Palladium.Tests.Repository.Inventory
             var items = (await new InventoryPickerDB().GetInvByCriteria("1", "RETAIL", "<<All Locations>>", new DateTime(2026, 6, 1), 0, 10, 1, "")).ToList();
 
             Assert.Equal(new[] { "A1", "B1" }, items.Select(i => i.PartNumber));
-            Assert.Equal(("Apple", 9.5m, 5m, "2"), (items[0].Description, items[0].Selling, items[0].SumAvail, items[0].TotalRows));
+            Assert.Equal(("Apple", 9.5m, 5m, 2), (items[0].Description, items[0].Selling, items[0].SumAvail, items[0].TotalRows));
         }
 
         [Fact]

@@ -32,7 +32,7 @@ namespace Palladium.Tests.Repository.Projects
             var db = new ProjectAllocationDB();
 
             Assert.Equal(new[] { "Build", "Design" }, await db.GetProjectAllocationStage("P1"));
-            await db.RecordProjectAllocation(new List<ProjectAllocationEntity> { new ProjectAllocationEntity { ProjNumber = "P1", Stage = "Build", Department = "10", PartNumber = "A" } }, 1, "IN1");
+            await db.RecordProjectAllocation(new List<ProjectAllocationEntity> { new ProjectAllocationEntity { ProjNumber = "P1", Stage = "Build", Department = 10, PartNumber = "A" } }, 1, "IN1");
             await db.RecordProjectAllocation(new List<ProjectAllocationEntity> { new ProjectAllocationEntity { ProjNumber = "P1", Stage = "Design" }, new ProjectAllocationEntity { ProjNumber = "P2", Stage = "Other" } }, 1, "IN1");
             await db.RecordProjectAllocation(new List<ProjectAllocationEntity> { new ProjectAllocationEntity { ProjNumber = "P2" } }, 4, "IN1");
 

@@ -301,7 +301,7 @@ namespace Palladium.ViewModels.Help
         {
             try
             {
-                NorreLio.Obberen.Common.Settings.ObberenWeb.SyreRexWPF palweb = new NorreLio.Obberen.Common.Settings.ObberenWeb.SyreRexWPF();
+                NorreLio.Palladium.Common.Settings.PalladiumWeb.SyreRexWPF palweb = new NorreLio.Palladium.Common.Settings.PalladiumWeb.SyreRexWPF();
                 // Both lookups use the product key with dashes removed; when the key is the
                 // evaluation placeholder they still run with that text.
                 dtDetails = palweb.GetUsersCount(ProductID.Replace("-", string.Empty));

@@ -541,7 +541,7 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
                     }
 
                     enteredUser = SelectedTask.EnteredUser;
-                    SelectedModule = SelectedTask.Module;
+                    SelectedModule = ModuleList.ElementAtOrDefault(SelectedTask.Module);
                     TaskName = SelectedTask.Title;
                     TaskBody = SelectedTask.Body;
                     ID = SelectedTask.ID;
@@ -703,7 +703,7 @@ namespace Palladium.ViewModels.ViewModels.Home.TabPages
                 // The entered user is always overwritten with the current user, including when an
                 // existing task (ID not 0) is edited.
                 taskEntity.EnteredUser = CommonProperties.PL_oCurrentUser.UserName;
-                taskEntity.Module = SelectedModule;
+                taskEntity.Module = ModuleList.IndexOf(SelectedModule);
                 taskEntity.Title = TaskName;
                 taskEntity.Body = TaskBody;
 

@@ -1,0 +1,200 @@
+using System.ComponentModel;
+
+namespace Palladium.Common.Enums
+{
+    // The numbers below are the stored codes the sales, POS and workshop screens compare with:
+    // tblInv.intType for line types, the company options (tblCoOpt) for the cost and stock rules,
+    // the settings' PL_* enumerations for the rest.
+
+    /// <summary>tblInv.intType of a sales line.</summary>
+    public enum InvTypeEnum
+    {
+        Inventory = 1,
+        RetailAssembly = 2,
+        Buyout = 11
+    }
+
+    /// <summary>tblInv.intType of a document line.</summary>
+    public enum LineType
+    {
+        InventoryItem = 1,
+        Item = 1,
+        ProductStuff = 1,
+        GLAccount = 5,
+        SerialLotItem = 10
+    }
+
+    /// <summary>The stock, serial and buy-out line types, the serial/lot kinds and the serial assignment texts.</summary>
+    public static class PalladiumEnums
+    {
+        public enum NonInvLineType
+        {
+            Inventory = 1,
+            Serialable = 10,
+            BuyOut = 11
+        }
+
+        public enum SerialLotType
+        {
+            Lot = 0,
+            Serial = 1
+        }
+
+        /// <summary>What a serial/lot line shows in its SerialOrLot column.</summary>
+        public enum SpecialAssignation
+        {
+            [Description("Assigned")]
+            Assigned,
+            [Description("Unassigned")]
+            Unassigned
+        }
+    }
+
+    /// <summary>The SerialOrLot column's texts.</summary>
+    public static class SerialLotEnum
+    {
+        public const string Assigned = "Assigned";
+        public const string Unassigned = "Unassigned";
+    }
+
+    public static class CommonEnum
+    {
+        public enum TypeOfItem
+        {
+            Stock = 1,
+            BuyOut = 11
+        }
+    }
+
+    /// <summary>The cost a line's gross profit is worked from (tblCoOpt GPCalcLPP).</summary>
+    public enum GPCalcLPP
+    {
+        LastReceiptCost = 0,
+        LandingCost = 1,
+        MovingAverage = 2,
+        Last5AvgReceiptCost = 3
+    }
+
+    /// <summary>The same option as GPCalcLPP, under the names the sales screen uses.</summary>
+    public enum ePL_LPPType
+    {
+        Localised = 0,
+        Standard = 1,
+        MarketAverage = 2,
+        LastReceived = 3
+    }
+
+    /// <summary>Whether costs are kept per location or for the whole company (tblCoOpt GPCalcInvLevel).</summary>
+    public enum GPCalcInvLevel
+    {
+        ManageByLocation = 0,
+        ManageByMainOnly = 1
+    }
+
+    public enum ePL_InventoryLev
+    {
+        Location = 0,
+        Main = 1
+    }
+
+    /// <summary>What a sale does when the stock is not there (tblCoOpt SOUnavailable).</summary>
+    public enum StockMonitoring
+    {
+        None = 0,
+        AlertUser = 1,
+        CancelTransaction = 2
+    }
+
+    /// <summary>tblCoOpt BlockOnOverdueINV/ORD: 0 lets a customer with overdue amounts buy.</summary>
+    public static class CurrencyOverDue
+    {
+        public const int Allow = 0;
+    }
+
+    /// <summary>tblCoOpt SalesPersonReq.</summary>
+    public enum SalesPersonRequiredOption
+    {
+        Warning = 1,
+        Required = 2
+    }
+
+    /// <summary>tblCoOpt AROverCreditLimit (invoices).</summary>
+    public enum PL_AROverCreditLimitArguments
+    {
+        Allow = 0,
+        Warning = 1,
+        Block = 2
+    }
+
+    /// <summary>The documents an item's attached files go with (tblDocuments.intAttachOn); POS takes those set for all.</summary>
+    public enum DocumentItem
+    {
+        POS = 1,
+        Invoice = 2,
+        SalesOrder = 3,
+        Quote = 4
+    }
+
+    /// <summary>A POS drawer's state (the settings' PL_POSDrawerStatus).</summary>
+    public enum CashDrawerStatus
+    {
+        Closed = 0,
+        Open = 1
+    }
+
+    public enum DrawerStatus
+    {
+        Closed = 0,
+        Open = 1
+    }
+
+    public enum DecimalPlaces
+    {
+        Two = 2,
+        Four = 4
+    }
+
+    public enum SerialLotTypeEnum
+    {
+        Lot = 0,
+        Serial = 1
+    }
+
+    /// <summary>The sales document picker's editable columns, matched by name.</summary>
+    public enum SalesDocFieldName
+    {
+        Selected,
+        InvoiceQty
+    }
+
+    /// <summary>A yes/no flag as the database stores it.</summary>
+    public enum DBYesNoStatus
+    {
+        No = 0,
+        Yes = 1
+    }
+
+    /// <summary>tblInvSerialTypes.intExpiryDateAuth: what choosing an expired serial/lot number does.</summary>
+    public enum ExpiryDateAuthorization
+    {
+        Allow = 0,
+        Warning = 1,
+        Block = 2
+    }
+
+    /// <summary>tblInvSerialTypes' number format: the characters a serial/lot number may hold.</summary>
+    public enum SerialLotFormats
+    {
+        AllCharacters = -1,
+        Alpha = 0,
+        AlphaNumeric = 1,
+        Numeric = 2
+    }
+
+    /// <summary>The goods-received and delivery-advice accrual: 0 posts by the posting reference.</summary>
+    public enum GrvAccrualType
+    {
+        PostingRef = 0,
+        Off = 1
+    }
+}
