@@ -223,14 +223,14 @@ namespace Palladium.Entities
     {
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -285,14 +285,14 @@ namespace Palladium.Entities
         public string BudgetName { get => _budgetName; set => Set(ref _budgetName, value); }
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -487,10 +487,10 @@ namespace Palladium.Entities
         public string NotificationEMAIL { get => _notificationEMAIL; set => Set(ref _notificationEMAIL, value); }
         private string _notificationSMS;
         public string NotificationSMS { get => _notificationSMS; set => Set(ref _notificationSMS, value); }
-        private string _approverType;
-        public string ApproverType { get => _approverType; set => Set(ref _approverType, value); }
-        private string _notificationType;
-        public string NotificationType { get => _notificationType; set => Set(ref _notificationType, value); }
+        private int _approverType;
+        public int ApproverType { get => _approverType; set => Set(ref _approverType, value); }
+        private int _notificationType;
+        public int NotificationType { get => _notificationType; set => Set(ref _notificationType, value); }
     }
 
     public partial class AssetEntity : BaseEntity
@@ -511,8 +511,8 @@ namespace Palladium.Entities
         public decimal? OpeningAccumulatedDepreciation1 { get => _openingAccumulatedDepreciation1; set => Set(ref _openingAccumulatedDepreciation1, value); }
         private decimal? _profitOrLossOnSale;
         public decimal? ProfitOrLossOnSale { get => _profitOrLossOnSale; set => Set(ref _profitOrLossOnSale, value); }
-        private bool _inactive;
-        public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
+        private bool? _inactive;
+        public bool? Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private decimal? _openingAccumulatedDepreciation2;
         public decimal? OpeningAccumulatedDepreciation2 { get => _openingAccumulatedDepreciation2; set => Set(ref _openingAccumulatedDepreciation2, value); }
         private decimal? _openingAccumulatedDepreciation3;
@@ -551,8 +551,8 @@ namespace Palladium.Entities
         public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
         public string Field12 { get => _field12; set => Set(ref _field12, value); }
-        private Guid _centerID;
-        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
+        private Guid? _centerID;
+        public Guid? CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private decimal? _residualValue;
         public decimal? ResidualValue { get => _residualValue; set => Set(ref _residualValue, value); }
         private decimal? _disposalAmount;
@@ -561,12 +561,12 @@ namespace Palladium.Entities
         public DateTime? DepreciateFrom { get => _depreciateFrom; set => Set(ref _depreciateFrom, value); }
         private string _vendNumber;
         public string VendNumber { get => _vendNumber; set => Set(ref _vendNumber, value); }
-        private int _period;
-        public int Period { get => _period; set => Set(ref _period, value); }
+        private int? _period;
+        public int? Period { get => _period; set => Set(ref _period, value); }
         private DateTime? _purchaseDate;
         public DateTime? PurchaseDate { get => _purchaseDate; set => Set(ref _purchaseDate, value); }
-        private bool _isSubAsset;
-        public bool IsSubAsset { get => _isSubAsset; set => Set(ref _isSubAsset, value); }
+        private bool? _isSubAsset;
+        public bool? IsSubAsset { get => _isSubAsset; set => Set(ref _isSubAsset, value); }
         private string _depreciationCode1;
         public string DepreciationCode1 { get => _depreciationCode1; set => Set(ref _depreciationCode1, value); }
         private string _depreciationCode2;
@@ -579,26 +579,26 @@ namespace Palladium.Entities
         public string DepreciationCode5 { get => _depreciationCode5; set => Set(ref _depreciationCode5, value); }
         private string _projNumber;
         public string ProjNumber { get => _projNumber; set => Set(ref _projNumber, value); }
-        private decimal _quantity;
-        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
+        private decimal? _quantity;
+        public decimal? Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _serialNumber;
         public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _tagNumber;
         public string TagNumber { get => _tagNumber; set => Set(ref _tagNumber, value); }
         private string _financeMethod;
         public string FinanceMethod { get => _financeMethod; set => Set(ref _financeMethod, value); }
-        private decimal _intRate;
-        public decimal IntRate { get => _intRate; set => Set(ref _intRate, value); }
+        private decimal? _intRate;
+        public decimal? IntRate { get => _intRate; set => Set(ref _intRate, value); }
         private string _accNumber;
         public string AccNumber { get => _accNumber; set => Set(ref _accNumber, value); }
         private string _capexOrder;
         public string CapexOrder { get => _capexOrder; set => Set(ref _capexOrder, value); }
-        private decimal _insuredValue;
-        public decimal InsuredValue { get => _insuredValue; set => Set(ref _insuredValue, value); }
-        private decimal _salvageValue;
-        public decimal SalvageValue { get => _salvageValue; set => Set(ref _salvageValue, value); }
-        private decimal _replacementValue;
-        public decimal ReplacementValue { get => _replacementValue; set => Set(ref _replacementValue, value); }
+        private decimal? _insuredValue;
+        public decimal? InsuredValue { get => _insuredValue; set => Set(ref _insuredValue, value); }
+        private decimal? _salvageValue;
+        public decimal? SalvageValue { get => _salvageValue; set => Set(ref _salvageValue, value); }
+        private decimal? _replacementValue;
+        public decimal? ReplacementValue { get => _replacementValue; set => Set(ref _replacementValue, value); }
         private string _notes;
         public string Notes { get => _notes; set => Set(ref _notes, value); }
         private string _barCode;
@@ -623,8 +623,8 @@ namespace Palladium.Entities
         public byte[] Files { get => _files; set => Set(ref _files, value); }
         private DateTime? _modified;
         public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private long _size;
         public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
@@ -647,8 +647,8 @@ namespace Palladium.Entities
 
     public partial class AssetLocationEntity : BaseEntity
     {
-        private DateTime _transferDate;
-        public DateTime TransferDate { get => _transferDate; set => Set(ref _transferDate, value); }
+        private DateTime? _transferDate;
+        public DateTime? TransferDate { get => _transferDate; set => Set(ref _transferDate, value); }
         private int? _dept;
         public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private long _iD;
@@ -679,14 +679,14 @@ namespace Palladium.Entities
         public string VendNumber { get => _vendNumber; set => Set(ref _vendNumber, value); }
         private string _assetCode;
         public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
-        private DateTime _repairDate;
-        public DateTime RepairDate { get => _repairDate; set => Set(ref _repairDate, value); }
+        private DateTime? _repairDate;
+        public DateTime? RepairDate { get => _repairDate; set => Set(ref _repairDate, value); }
         private string _costCode;
         public string CostCode { get => _costCode; set => Set(ref _costCode, value); }
         private string _invPDocID;
         public string InvPDocID { get => _invPDocID; set => Set(ref _invPDocID, value); }
-        private decimal _cost;
-        public decimal Cost { get => _cost; set => Set(ref _cost, value); }
+        private decimal? _cost;
+        public decimal? Cost { get => _cost; set => Set(ref _cost, value); }
         private string _addInfo;
         public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _partNumber;
@@ -757,18 +757,18 @@ namespace Palladium.Entities
         public long ID { get => _iD; set => Set(ref _iD, value); }
         private string _assetCode;
         public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
-        private decimal _years;
-        public decimal Years { get => _years; set => Set(ref _years, value); }
-        private string _months;
-        public string Months { get => _months; set => Set(ref _months, value); }
+        private int? _years;
+        public int? Years { get => _years; set => Set(ref _years, value); }
+        private int? _months;
+        public int? Months { get => _months; set => Set(ref _months, value); }
         private string _unit;
         public string Unit { get => _unit; set => Set(ref _unit, value); }
-        private decimal _fromField;
-        public decimal FromField { get => _fromField; set => Set(ref _fromField, value); }
-        private decimal _toField;
-        public decimal ToField { get => _toField; set => Set(ref _toField, value); }
-        private decimal _total;
-        public decimal Total { get => _total; set => Set(ref _total, value); }
+        private decimal? _fromField;
+        public decimal? FromField { get => _fromField; set => Set(ref _fromField, value); }
+        private decimal? _toField;
+        public decimal? ToField { get => _toField; set => Set(ref _toField, value); }
+        private decimal? _total;
+        public decimal? Total { get => _total; set => Set(ref _total, value); }
     }
 
     public partial class AssetsEntity : BaseEntity
@@ -873,14 +873,14 @@ namespace Palladium.Entities
     {
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -3469,14 +3469,14 @@ namespace Palladium.Entities
     {
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;

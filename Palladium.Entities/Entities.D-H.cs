@@ -295,14 +295,14 @@ namespace Palladium.Entities
     {
         private string _fileName;
         public string FileName { get => _fileName; set => Set(ref _fileName, value); }
-        private string _imgFile;
-        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
+        private byte[] _imgFile;
+        public byte[] ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delDriverCode;
         public string DelDriverCode { get => _delDriverCode; set => Set(ref _delDriverCode, value); }
         private DateTime _dateModified;
         public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private long _size;
         public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
@@ -415,14 +415,14 @@ namespace Palladium.Entities
     {
         private string _fileName;
         public string FileName { get => _fileName; set => Set(ref _fileName, value); }
-        private string _imgFile;
-        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
+        private byte[] _imgFile;
+        public byte[] ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delMethodCode;
         public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private DateTime _dateModified;
         public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private long _size;
         public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
@@ -473,14 +473,14 @@ namespace Palladium.Entities
     {
         private string _fileName;
         public string FileName { get => _fileName; set => Set(ref _fileName, value); }
-        private string _imgFile;
-        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
+        private byte[] _imgFile;
+        public byte[] ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delRouteCode;
         public string DelRouteCode { get => _delRouteCode; set => Set(ref _delRouteCode, value); }
         private DateTime _dateModified;
         public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private long _size;
         public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
@@ -515,14 +515,14 @@ namespace Palladium.Entities
     {
         private string _fileName;
         public string FileName { get => _fileName; set => Set(ref _fileName, value); }
-        private string _imgFile;
-        public string ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
+        private byte[] _imgFile;
+        public byte[] ImgFile { get => _imgFile; set => Set(ref _imgFile, value); }
         private string _delVehicleCode;
         public string DelVehicleCode { get => _delVehicleCode; set => Set(ref _delVehicleCode, value); }
         private DateTime _dateModified;
         public DateTime DateModified { get => _dateModified; set => Set(ref _dateModified, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private long _size;
         public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
@@ -760,8 +760,8 @@ namespace Palladium.Entities
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private int _colNo;
         public int ColNo { get => _colNo; set => Set(ref _colNo, value); }
-        private string _value;
-        public string Value { get => _value; set => Set(ref _value, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
         private string _colHeading;
         public string ColHeading { get => _colHeading; set => Set(ref _colHeading, value); }
         private bool _visible;
@@ -1048,10 +1048,10 @@ namespace Palladium.Entities
         public byte[] File { get => _file; set => Set(ref _file, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
-        private string _documentID;
-        public string DocumentID { get => _documentID; set => Set(ref _documentID, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
+        private int? _documentID;
+        public int? DocumentID { get => _documentID; set => Set(ref _documentID, value); }
         private DateTime? _modified;
         public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
         private string _extension;

@@ -531,8 +531,8 @@ namespace Palladium.Entities
         public string KenyaItemCode { get => _kenyaItemCode; set => Set(ref _kenyaItemCode, value); }
         private decimal _vendorPrice;
         public decimal VendorPrice { get => _vendorPrice; set => Set(ref _vendorPrice, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private long? _binId;
+        public long? BinId { get => _binId; set => Set(ref _binId, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
         private bool _isMethod;
@@ -854,16 +854,16 @@ namespace Palladium.Entities
     {
         private int _access;
         public int Access { get => _access; set => Set(ref _access, value); }
-        private string _locationType;
-        public string LocationType { get => _locationType; set => Set(ref _locationType, value); }
+        private int _locationType;
+        public int LocationType { get => _locationType; set => Set(ref _locationType, value); }
         private string _displayLocationType;
         public string DisplayLocationType { get => _displayLocationType; set => Set(ref _displayLocationType, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private decimal _displayValue;
-        public decimal DisplayValue { get => _displayValue; set => Set(ref _displayValue, value); }
-        private string _value;
-        public string Value { get => _value; set => Set(ref _value, value); }
+        private string _displayValue;
+        public string DisplayValue { get => _displayValue; set => Set(ref _displayValue, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
     }
 
     public partial class InvLotExtEntity : BaseEntity
@@ -924,12 +924,12 @@ namespace Palladium.Entities
 
     public partial class InvPricelistTabCustomEntity : BaseEntity
     {
-        private DateTime? _startDate;
-        public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
-        private DateTime? _finishDate;
-        public DateTime? FinishDate { get => _finishDate; set => Set(ref _finishDate, value); }
-        private DateTime _displayDate;
-        public DateTime DisplayDate { get => _displayDate; set => Set(ref _displayDate, value); }
+        private DateTime _startDate;
+        public DateTime StartDate { get => _startDate; set => Set(ref _startDate, value); }
+        private DateTime _finishDate;
+        public DateTime FinishDate { get => _finishDate; set => Set(ref _finishDate, value); }
+        private string _displayDate;
+        public string DisplayDate { get => _displayDate; set => Set(ref _displayDate, value); }
         private List<string> _displayDateList;
         public List<string> DisplayDateList { get => _displayDateList; set => Set(ref _displayDateList, value); }
     }
@@ -946,8 +946,8 @@ namespace Palladium.Entities
         public DateTime Date { get => _date; set => Set(ref _date, value); }
         private DateTime? _journalDate;
         public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
-        private DateTime _displayDate;
-        public DateTime DisplayDate { get => _displayDate; set => Set(ref _displayDate, value); }
+        private string _displayDate;
+        public string DisplayDate { get => _displayDate; set => Set(ref _displayDate, value); }
         private string _displayRequiredDate;
         public string DisplayRequiredDate { get => _displayRequiredDate; set => Set(ref _displayRequiredDate, value); }
         private DateTime _requiredDate;
@@ -960,10 +960,10 @@ namespace Palladium.Entities
         public string DisplayOrderDate { get => _displayOrderDate; set => Set(ref _displayOrderDate, value); }
         private DateTime _orderDate;
         public DateTime OrderDate { get => _orderDate; set => Set(ref _orderDate, value); }
-        private decimal _margin;
-        public decimal Margin { get => _margin; set => Set(ref _margin, value); }
-        private string _marginPer;
-        public string MarginPer { get => _marginPer; set => Set(ref _marginPer, value); }
+        private string _margin;
+        public string Margin { get => _margin; set => Set(ref _margin, value); }
+        private decimal _marginPer;
+        public decimal MarginPer { get => _marginPer; set => Set(ref _marginPer, value); }
     }
 
     public partial class InvSerialExtEntity : BaseEntity
@@ -1180,8 +1180,8 @@ namespace Palladium.Entities
         public decimal SumQty { get => _sumQty; set => Set(ref _sumQty, value); }
         private decimal _sumValue;
         public decimal SumValue { get => _sumValue; set => Set(ref _sumValue, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private decimal _totalQty;
         public decimal TotalQty { get => _totalQty; set => Set(ref _totalQty, value); }
         private decimal _currentQty;
@@ -1208,14 +1208,14 @@ namespace Palladium.Entities
     {
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -1240,14 +1240,14 @@ namespace Palladium.Entities
     {
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -1266,14 +1266,14 @@ namespace Palladium.Entities
 
     public partial class InvTransactionTabCustomEntity : BaseEntity
     {
-        private int _transType;
-        public int TransType { get => _transType; set => Set(ref _transType, value); }
+        private string _transType;
+        public string TransType { get => _transType; set => Set(ref _transType, value); }
         private DateTime _date;
         public DateTime Date { get => _date; set => Set(ref _date, value); }
         private string _document;
         public string Document { get => _document; set => Set(ref _document, value); }
-        private DateTime _displayDate;
-        public DateTime DisplayDate { get => _displayDate; set => Set(ref _displayDate, value); }
+        private string _displayDate;
+        public string DisplayDate { get => _displayDate; set => Set(ref _displayDate, value); }
         private int _module;
         public int Module { get => _module; set => Set(ref _module, value); }
     }
@@ -2821,8 +2821,8 @@ namespace Palladium.Entities
     {
         private Guid _docGUID;
         public Guid DocGUID { get => _docGUID; set => Set(ref _docGUID, value); }
-        private List<ProfileItemEntity> _profileItems;
-        public List<ProfileItemEntity> ProfileItems { get => _profileItems; set => Set(ref _profileItems, value); }
+        private List<DimensionsEntity> _profileItems;
+        public List<DimensionsEntity> ProfileItems { get => _profileItems; set => Set(ref _profileItems, value); }
     }
 
     public partial class LinkedAccLabelDynamicEntity : BaseEntity

@@ -33,8 +33,8 @@ namespace Palladium.Entities
         public string UserName { get => _userName; set => Set(ref _userName, value); }
         private string _preferredNotification;
         public string PreferredNotification { get => _preferredNotification; set => Set(ref _preferredNotification, value); }
-        private string _approverType;
-        public string ApproverType { get => _approverType; set => Set(ref _approverType, value); }
+        private int _approverType;
+        public int ApproverType { get => _approverType; set => Set(ref _approverType, value); }
         private decimal _docLimitIncl;
         public decimal DocLimitIncl { get => _docLimitIncl; set => Set(ref _docLimitIncl, value); }
         private bool _isInsert;
@@ -445,6 +445,10 @@ namespace Palladium.Entities
 
     public partial class PriceListInfoEntity : BaseEntity
     {
+        private string _priceList;
+        public string PriceList { get => _priceList; set => Set(ref _priceList, value); }
+        private decimal _price;
+        public decimal Price { get => _price; set => Set(ref _price, value); }
     }
 
     public partial class PriceListsByDateEntity : BaseEntity
@@ -1131,8 +1135,8 @@ namespace Palladium.Entities
         public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _linkedAccountWorkInProgress;
         public string LinkedAccountWorkInProgress { get => _linkedAccountWorkInProgress; set => Set(ref _linkedAccountWorkInProgress, value); }
-        private string _gLHelper;
-        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
+        private GLEntryHelperEntity _gLHelper;
+        public GLEntryHelperEntity GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
     }
 
     public partial class RequisitionReasonEntity : BaseEntity

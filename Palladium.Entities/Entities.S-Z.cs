@@ -1237,14 +1237,14 @@ namespace Palladium.Entities
     {
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -3832,10 +3832,10 @@ namespace Palladium.Entities
 
     public partial class WSResourceUsageReportEntity : BaseEntity
     {
-        private int _qtyOut;
-        public int QtyOut { get => _qtyOut; set => Set(ref _qtyOut, value); }
-        private int _valueOut;
-        public int ValueOut { get => _valueOut; set => Set(ref _valueOut, value); }
+        private decimal _qtyOut;
+        public decimal QtyOut { get => _qtyOut; set => Set(ref _qtyOut, value); }
+        private decimal _valueOut;
+        public decimal ValueOut { get => _valueOut; set => Set(ref _valueOut, value); }
         private string _code;
         public string Code { get => _code; set => Set(ref _code, value); }
         private decimal _openQty;
@@ -3846,14 +3846,14 @@ namespace Palladium.Entities
         public string Description { get => _description; set => Set(ref _description, value); }
         private int _type;
         public int Type { get => _type; set => Set(ref _type, value); }
-        private string _qtyIn;
-        public string QtyIn { get => _qtyIn; set => Set(ref _qtyIn, value); }
+        private decimal _qtyIn;
+        public decimal QtyIn { get => _qtyIn; set => Set(ref _qtyIn, value); }
         private decimal _qty;
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
-        private string _value;
-        public string Value { get => _value; set => Set(ref _value, value); }
-        private string _valueIn;
-        public string ValueIn { get => _valueIn; set => Set(ref _valueIn, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
+        private decimal _valueIn;
+        public decimal ValueIn { get => _valueIn; set => Set(ref _valueIn, value); }
         private string _orderByCol;
         public string OrderByCol { get => _orderByCol; set => Set(ref _orderByCol, value); }
     }
@@ -4086,8 +4086,8 @@ namespace Palladium.Entities
     {
         private string _wIPDocID;
         public string WIPDocID { get => _wIPDocID; set => Set(ref _wIPDocID, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jBDocID;
         public string JBDocID { get => _jBDocID; set => Set(ref _jBDocID, value); }
         private string _ownerCode;
@@ -4098,8 +4098,8 @@ namespace Palladium.Entities
 
     public partial class WorkshopWIPReportEntity : BaseEntity
     {
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
         public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _partNumber;
@@ -4136,8 +4136,8 @@ namespace Palladium.Entities
         public string VendDesc { get => _vendDesc; set => Set(ref _vendDesc, value); }
         private decimal _monthlyDeptLimitIncl;
         public decimal MonthlyDeptLimitIncl { get => _monthlyDeptLimitIncl; set => Set(ref _monthlyDeptLimitIncl, value); }
-        private string _approverType;
-        public string ApproverType { get => _approverType; set => Set(ref _approverType, value); }
+        private int _approverType;
+        public int ApproverType { get => _approverType; set => Set(ref _approverType, value); }
         private bool _isInsert;
         public bool IsInsert { get => _isInsert; set => Set(ref _isInsert, value); }
     }

@@ -156,7 +156,7 @@ namespace Palladium.ViewModels
                 ListBOM = new ObservableCollection<InvBOMEntity>(bomConfig);
                 foreach (var obj in ListBOM)
                 {
-                    decimal? qty = obj.Qty * ItemQty;
+                    decimal qty = obj.Qty * ItemQty;
                     obj.Qty = qty;
                     obj.BOMQty = obj.BOMQty;
                 }
@@ -583,7 +583,7 @@ namespace Palladium.ViewModels
                     invBinExtLst.Alloc = item.Alloc;
                     invBinExtLst.Avail = item.Avail;
                     invBinExtLst.BinCode = item.BinCode;
-                    invBinExtLst.Desc = item.Description;
+                    invBinExtLst.Description = item.Description;
                     invBinExtLst.LocName = item.LocName;
                     invBinExtLst.OnHand = item.OnHand;
                     invBinExtLst.PartNumber = item.PartNumber;

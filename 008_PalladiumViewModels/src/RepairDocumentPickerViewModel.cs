@@ -433,7 +433,7 @@ namespace Palladium.ViewModels
                 // Only locations with a user name attached are offered. They come after the
                 // all-locations entry, which must stay at index 0 because the filters compare
                 // against ElementAt(0) to mean "no location filter".
-                ObservableCollection<InvLocEntity> ListInvLocation = await _commonAccessDB.GetInvoiceLocations(SystemVariables.UserName);
+                ObservableCollection<InvLocEntity> ListInvLocation = new ObservableCollection<InvLocEntity>(await _commonAccessDB.GetInvoiceLocations(SystemVariables.UserName));
                 foreach (InvLocEntity oInvLocEntity in ListInvLocation)
                 {
                     if (!string.IsNullOrEmpty(oInvLocEntity.UserName))
@@ -632,8 +632,8 @@ namespace Palladium.ViewModels
                 GetPurchaseDocumentSetEntity getPurchaseDocumentSetEntity = new GetPurchaseDocumentSetEntity();
                 getPurchaseDocumentSetEntity.TypePOPIToFindEnumValue = (int)TypePOPIToFindEnum;
                 getPurchaseDocumentSetEntity.IsCriteriaWorkflow = IsCriteriaWorkflow;
-                getPurchaseDocumentSetEntity.DocumentStartDate = DocumentStartDate;
-                getPurchaseDocumentSetEntity.DocumentEndDate = DocumentEndDate;
+                getPurchaseDocumentSetEntity.DocumentStartDate = DocumentStartDate ?? DateTime.MinValue;
+                getPurchaseDocumentSetEntity.DocumentEndDate = DocumentEndDate ?? DateTime.MinValue;
                 getPurchaseDocumentSetEntity.IsFilter = IsFilter;
                 getPurchaseDocumentSetEntity.CreateReturn = 0;
                 getPurchaseDocumentSetEntity.VendorNameLabel = VendorNameLabel;

@@ -54,7 +54,7 @@ namespace Palladium.BusinessService.Warehouse
                 foreach (var file in files)
                 {
                     db.Execute("INSERT INTO " + Table + "F (" + Code + ", strFileName, dteModified, strType, intSize, strUserName, bitEnc, imgFile) VALUES (@SQCode, @strFileName, @dteModified, @strType, @intSize, @strUserName, @bitEnc, @imgFile)",
-                        new { SQCode = code, strFileName = file.FileName, dteModified = file.Modified, strType = file.Type.ToString(), intSize = file.Size, strUserName = file.UserName, bitEnc = file.Encrypted, imgFile = string.IsNullOrEmpty(file.Image) ? null : Convert.FromBase64String(file.Image) });
+                        new { SQCode = code, strFileName = file.FileName, dteModified = file.Modified, strType = file.Type, intSize = file.Size, strUserName = file.UserName, bitEnc = file.Encrypted, imgFile = file.Image });
                 }
                 more?.Invoke(db);
                 db.Commit();
@@ -65,9 +65,9 @@ namespace Palladium.BusinessService.Warehouse
         /// <summary>A file of a list row as the screens hand it over (the content as base64 text).</summary>
         protected sealed class FileRow
         {
-            public string FileName, UserName, Image;
+            public string FileName, UserName, Type;
             public DateTime Modified;
-            public int Type;
+            public byte[] Image;
             public long Size;
             public bool Encrypted;
         }

@@ -197,4 +197,23 @@ namespace Palladium.Common.Enums
         PostingRef = 0,
         Off = 1
     }
+
+    /// <summary>The workshop document picker's sort choices, in the order its list shows them.</summary>
+    public enum WorkShopDocPickerSortFields
+    {
+        [Description("Job Number")]
+        JobNumber = 0,
+        [Description("Serviceable Item Code")]
+        SerItemCode = 1,
+        [Description("Owner Code")]
+        OwnerCode = 2,
+        [Description("Customer Code")]
+        CustomerCode = 3,
+        [Description("Date")]
+        Date = 4,
+        [Description("Reference Number")]
+        ReferenceNumber = 5,
+        [Description("Total")]
+        Total = 6
+    }
 }

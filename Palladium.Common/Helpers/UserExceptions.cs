@@ -30,6 +30,15 @@ namespace Palladium.Common.Helpers
         }
     }
 
+    /// <summary>A date lies outside the period the company's years cover (e.g. no last year yet).</summary>
+    internal class DateOutOfRangeException : NorreLio.Palladium.Common.Settings.DateOutOfRangeException
+    {
+        public DateOutOfRangeException(string message)
+            : base(message)
+        {
+        }
+    }
+
     /// <summary>An item the document or import names is not in inventory.</summary>
     internal class InventoryNotFoundException : NorreLio.Palladium.Common.Settings.InventoryNotFoundException
     {

@@ -160,8 +160,8 @@ namespace Palladium.Entities.Workshop
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _ownerName;
         public string OwnerName { get => _ownerName; set => Set(ref _ownerName, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
         public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _serviceableItemCode;

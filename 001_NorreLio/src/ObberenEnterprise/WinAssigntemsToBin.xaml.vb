@@ -1,7 +1,7 @@
 Imports System.Windows
 Imports System.Windows.Controls
-Imports Obberen.Controls.PalComponents
-Imports Obberen.DAL
+Imports Palladium.Controls.PalComponents
+Imports Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
@@ -13,7 +13,7 @@ Public Class winAssignItemsToBin
 
 #Region "Class Constructors and Declarations"
 
-    Dim dal As Global.Obberen.DAL.DAL
+    Dim dal As Global.Palladium.DAL.DAL
     Dim blnActiveflg As Boolean = False
     Dim strBinCode As String
     Dim strLocationName As String
@@ -72,7 +72,7 @@ Public Class winAssignItemsToBin
     ''' </summary>
     Private Sub Window_Loaded(sender As Object, e As RoutedEventArgs)
         ' Create Data Access Layer Instance
-        dal = New Global.Obberen.DAL.DAL(Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        dal = New Global.Palladium.DAL.DAL(Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
         Try
             ' Load all Combobox items
@@ -176,7 +176,7 @@ Public Class winAssignItemsToBin
             End If
 
             ' Create Data Access Layer Instance
-            dal = New Global.Obberen.DAL.DAL(Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            dal = New Global.Palladium.DAL.DAL(Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
             ' The table is fetched only when empty, so edits in it survive later searches and
             ' filter changes.

@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arBudgetIncome
-    Private dal As Global.Obberen.DAL.DAL
+    Private dal As Global.Palladium.DAL.DAL
 
     Private Sub GroupHeaderSection1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format
         ' GroupSeq 1, 4 and 5 are tested before Type, so their label wins whatever the account

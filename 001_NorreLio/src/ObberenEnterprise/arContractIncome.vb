@@ -20,7 +20,7 @@ Public Class arContractIncome
     Dim TotalCostOfSalesBudget As Decimal = 0
     Dim TotalInterestBudget As Decimal = 0
     Dim TotalTaxBudget As Decimal = 0
-    Dim dataAccess As Global.Obberen.DAL.DAL
+    Dim dataAccess As Global.Palladium.DAL.DAL
 
     Private Sub GroupHeaderSection1_Format(sender As Object, e As EventArgs) Handles GroupHeaderSection1.Format
         ' GroupSeq 1, 4 and 5 take their labels from GroupSeq and ignore Type.

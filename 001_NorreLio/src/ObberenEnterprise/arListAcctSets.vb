@@ -1,8 +1,8 @@
 Imports System.ComponentModel
 Imports GrapeCity.ActiveReports
-Imports Obberen.VIEWS
-Imports Obberen.DAL
-Imports Obberen.BUSINESSSERVICE
+Imports Palladium.VIEWS
+Imports Palladium.DAL
+Imports Palladium.BUSINESSSERVICE
 Imports VBReport = GrapeCity.ActiveReports.SectionReport
 
 Namespace NorreLio.PalladiumEnterprise

@@ -347,7 +347,7 @@ Public Class frmAccountItemAlloc
         blnFormLoading = True
 
         If Len(txtAcct1.Text) = 0 Then
-            Dim ex As New NorreLio.Obberen.Common.Settings.InvalidUserOperationException("Please select an account.")
+            Dim ex As New NorreLio.Palladium.Common.Settings.InvalidUserOperationException("Please select an account.")
             ErrorDialog.Show(ex, Me, False)
             blnFormLoading = False
             Exit Sub
@@ -570,7 +570,7 @@ Public Class frmAccountItemAlloc
             ' Checked before any connection or transaction is opened, so an unbalanced allocation
             ' writes nothing. nudAllocatedNet holds |sum of column 6 - sum of column 7|.
             If nudAllocatedNet.Value <> 0 Then
-                Throw New NorreLio.Obberen.Common.Settings.InvalidUserOperationException("The Allocated Debits and Credits must balance")
+                Throw New NorreLio.Palladium.Common.Settings.InvalidUserOperationException("The Allocated Debits and Credits must balance")
             End If
 
             If cn.State <> ConnectionState.Open Then cn.Open()

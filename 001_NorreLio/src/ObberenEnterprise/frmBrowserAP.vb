@@ -36,7 +36,6 @@ Partial Public Class frmBrowserAP
     Friend WithEvents tpItemPricing As TabPage
     Friend WithEvents fgItemPricing As C1FlexGrid
 
-    Private blnFormLoading As Boolean
 
     Private Sub tsExport_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsExport.Click
 

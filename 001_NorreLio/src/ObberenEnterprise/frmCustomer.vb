@@ -1,7 +1,7 @@
 Imports System
 Imports System.Data
 Imports System.Data.SqlClient
-Imports Obberen.Common
+Imports Palladium.Common
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmCustomer
@@ -12,12 +12,10 @@ Partial Public Class frmCustomer
     ''' edited contact's strCustName.
     ''' </summary>
     Dim strCustNameInDB As String
-    Friend blnIsNew As Boolean
     ''' <summary>
     ''' While blnIsNew is True, contacts are stored under this value in strCustName instead of under
     ''' strCustNameInDB. RefreshContacts chooses between the two.
     ''' </summary>
-    Friend guidTempNumber As String
 
     Friend WithEvents txtStreet1 As System.Windows.Forms.TextBox
     Friend WithEvents txtStreet2 As System.Windows.Forms.TextBox
@@ -462,7 +460,7 @@ Partial Public Class frmCustomer
                 For Each lvwLocationItem As ListViewItem In lvwLocations.Items
                     ' Check if new location name already exists
                     If StrComp(lvwLocationItem.Text, Dialog.txtName.Text, CompareMethod.Text) = 0 Then
-                        Throw New Obberen.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
+                        Throw New Palladium.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
                     End If
                 Next
 
@@ -611,7 +609,7 @@ Partial Public Class frmCustomer
                     For Each lvwLocationItem As ListViewItem In lvwLocations.Items
                         ' Check if edit location name already exists
                         If lvwLocationItem.Index <> lvwLocations.SelectedItems(0).Index AndAlso StrComp(lvwLocationItem.Text, Dialog.txtName.Text, CompareMethod.Text) = 0 Then
-                            Throw New Obberen.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
+                            Throw New Palladium.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
                         End If
                     Next
 

@@ -1,8 +1,8 @@
 Imports System
-Imports Obberen.Common
-Imports Obberen.Common.CommonConstants
-Imports Obberen.Common.Helpers
-Imports Obberen.Entities
+Imports Palladium.Common
+Imports Palladium.Common.CommonConstants
+Imports Palladium.Common.Helpers
+Imports Palladium.Entities
 Imports System.Data.SqlClient
 Imports System.Drawing
 

@@ -1,8 +1,8 @@
 Imports System.Data
 Imports System.Data.SqlClient
-Imports Obberen.Controls
-Imports Obberen.Entities
-Imports Obberen.ViewModels
+Imports Palladium.Controls
+Imports Palladium.Entities
+Imports Palladium.ViewModels
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmDeliveryAdviceView
@@ -20,7 +20,7 @@ Public Class frmDeliveryAdviceView
     Dim decExchangeRate As Decimal = 1
 
     'TAX variables
-    Friend oTaxCodes As Obberen.Common.Tax.clTaxCodes
+    Friend oTaxCodes As Palladium.Common.Tax.clTaxCodes
 
     'Required fields
     Dim strDocumentTerms As String = ""
@@ -42,7 +42,7 @@ Public Class frmDeliveryAdviceView
         ' Add any initialization after the InitializeComponent() call.
 
         If DocNumber IsNot Nothing OrElse RevisionNumber <= 0 Then
-            tslCoName.Text = Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName
+            tslCoName.Text = Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
             docnum = DocNumber
             revNumber = CInt(CStr(RevisionNumber))
             transType = TransactionType
@@ -96,7 +96,7 @@ Public Class frmDeliveryAdviceView
                 If Not dtrReader.HasRows Then
                     ' When no rows are found, this is raised and shown through ErrorDialog below,
                     ' and no dialog opens.
-                    Throw New Obberen.Common.Settings.NoDataFoundException("User / Document not found.")
+                    Throw New Palladium.Common.Settings.NoDataFoundException("User / Document not found.")
                 End If
 
                 'Read one row
@@ -313,7 +313,7 @@ Public Class frmDeliveryAdviceView
             tblLineItems.Columns.Add("intType", GetType(Integer))
             tblLineItems.Columns.Add("imgTaxObj", GetType(Byte()))
             tblLineItems.Columns.Add("GPCalc", GetType(Decimal))
-            tblLineItems.Columns.Add("TaxObject", GetType(Obberen.Common.Tax.clTaxLine))
+            tblLineItems.Columns.Add("TaxObject", GetType(Palladium.Common.Tax.clTaxLine))
             tblLineItems.Columns.Add("decLastPPUnit", GetType(Decimal))
 
             'Load detail
@@ -354,11 +354,11 @@ Public Class frmDeliveryAdviceView
             For i = 0 To dt2.Rows.Count - 1
 
                 Try
-                    Dim tlNew As Obberen.Common.Tax.clTaxLine
+                    Dim tlNew As Palladium.Common.Tax.clTaxLine
                     ' If deserialising fails, the error is swallowed and TaxObject stays empty for
                     ' that row. The quantity is still summed because the sum sits outside this
                     ' Try.
-                    tlNew = Obberen.Common.Tax.modTxFunctions.TaxObjectDeserialize(dt2.Rows.Item(i).Item("imgTaxObj"))
+                    tlNew = Palladium.Common.Tax.modTxFunctions.TaxObjectDeserialize(dt2.Rows.Item(i).Item("imgTaxObj"))
                     dt2.Rows.Item(i).Item("TaxObject") = tlNew
 
                 Catch ex As System.Runtime.Serialization.SerializationException

@@ -1,4 +1,4 @@
-Imports Obberen.DAL
+Imports Palladium.DAL
 Imports NorreLio.Obberen
 
 Namespace NorreLio.PalladiumEnterprise
@@ -30,28 +30,17 @@ Partial Public Class frmDepositSlips
     Dim blnAcctDialogUsed As Boolean
 
     ' Flag used to indicate whether transaction has been posted.
-    Dim blnPosted As Boolean
     ' Journal ID of transaction once it has been posted.
-    Dim lngJournalID As Long
 
     ' Number for the next deposit slip.
-    Dim lngNextDPNumber As Long
 
     ' Using Cash Book Accounts flag and its components.
-    Friend blnUsingCashBook As Boolean
-    Friend intCBAccount As String
-    Friend strCBAcctDesc As String
 
     ' Vars for Adjusting Entries.
-    Dim lngAdjJournalID As Long
-    Dim dteAdjJournalDate As Date
-    Dim blnAdjustingEntry As Boolean
 
     ' Temp guid field.
-    Dim strTempGuid As String
 
     ' RecordInProgress field.
-    Dim blnRecordInProgress As Boolean
 
     ' ClearForm Procedure.
     Private Function ClearForm(ForceClear As Boolean) As Boolean
@@ -234,7 +223,7 @@ Partial Public Class frmDepositSlips
         ClearForm(False)
         ' Uses whatever strTempGuid ClearForm left, so the paperclip icon matches the slip still
         ' shown even when the clear was declined.
-        Global.Obberen.Controls.General.SetExistingFiles(strTempGuid, Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
     End Sub
 
     ''' <summary>

@@ -1,6 +1,6 @@
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
-Imports NorreLio.Obberen.Common.My.Resources
+Imports NorreLio.Palladium.Common.My.Resources
 
 
 Imports System.Data.SqlClient
@@ -33,20 +33,10 @@ Partial Public Class frmInvCountNew
     Friend WithEvents txtAcct1 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents txtDesc1 As System.Windows.Forms.ToolStripLabel
 
-    Private lngJournalID As Long
 
-    Private blnStockTakeMethod As Boolean
-    Private blnNegInvMovingAvg As Boolean
-    Private blnRecordInProgress As Boolean
-    Private lngNextDocNumber As Long
 
-    Private dtePickerStartDate As Date
-    Private dtePickerEndDate As Date
 
-    Private strTempGuid As String
 
-    Private blnAutoCenters As Boolean
-    Private blnCenterAllocPerc As Boolean
 
     Private Sub CheckBinMismatch()
         Try

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports RennoLia
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmInvDimensions

@@ -2,12 +2,12 @@ Imports System.Text.RegularExpressions
 Imports System.Windows
 Imports System.Windows.Input
 Imports NorreLio.Obberen
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 
 Namespace NorreLio.PalladiumEnterprise
     Public Class frmJournalEntWizard
 
-        Dim dal As Global.Obberen.DAL.DAL
+        Dim dal As Global.Palladium.DAL.DAL
         ''' <summary>
         ''' This holds "Ok" only after OK succeeds. Cancel and any close of the window leave it as
         ''' "Cancel".
@@ -23,7 +23,7 @@ Namespace NorreLio.PalladiumEnterprise
         Private blnIsLoaded As Boolean = False
 
         Public Sub New(ByVal dteReversingDate As Date)
-            dal = New Global.Obberen.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            dal = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
             mdtpReversingDate = dteReversingDate
             InitializeComponent()
         End Sub

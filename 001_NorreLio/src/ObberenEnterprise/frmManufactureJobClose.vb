@@ -1,4 +1,4 @@
-Imports Obberen.DAL
+Imports Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -113,7 +113,7 @@ Partial Public Class frmManufactureJobClose
     Friend WithEvents btnSeperator22 As System.Windows.Forms.ToolStripSeparator
     ''' <summary>
     ''' These declarations use unqualified WinForms type names, which resolve only through a
-    ''' project-level import of System.Windows.Forms, since this file imports only Obberen.DAL.
+    ''' project-level import of System.Windows.Forms, since this file imports only Palladium.DAL.
     ''' </summary>
     Friend WithEvents mnuManufacturing As ToolStripMenuItem
     Friend WithEvents mnuProjects As ToolStripMenuItem
@@ -123,7 +123,7 @@ Partial Public Class frmManufactureJobClose
     ''' Qualified from Global so the type name is looked up from the root namespace and cannot bind
     ''' to a nearer namespace or member also named Obberen or DAL.
     ''' </summary>
-    Private dal As Global.Obberen.DAL.DAL
+    Private dal As Global.Palladium.DAL.DAL
     Private lngJournalID As Long = 0
     Private blnAutoProjects As Boolean = False
     Private strTempGuid As String = String.Empty

@@ -1,6 +1,6 @@
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports System.IO
-Imports Obberen.Common.Helpers
+Imports Palladium.Common.Helpers
 Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise
@@ -10,12 +10,10 @@ Partial Public Class frmManufactureJobs
     ''' <summary>
     ''' When set, a pick list run ends with ScaleExport.
     ''' </summary>
-    Private blnScaleActivated As Boolean
     ''' <summary>
     ''' This is set only while FileRecord runs from a report handler, and it is cleared in Finally
     ''' even when recording throws.
     ''' </summary>
-    Private blnRecordInProgress As Boolean
 
     Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
     Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox

@@ -1,45 +1,27 @@
-Imports Obberen.Controls
+Imports Palladium.Controls
 
-Imports Obberen.DAL
+Imports Palladium.DAL
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
-Imports Obberen.DataAccess.Repository
+Imports Palladium.DataAccess.Repository
 Imports NorreLio.Palladium.Common.Settings
-Imports Obberen.BusinessService
+Imports Palladium.BusinessService
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufacturePostWIP
     Inherits System.Windows.Forms.Form
 
     Private dal As DAL
-    Private lngJournalID As Long
-    Private strTempGuid As String
 
     Private lngNextWIPNumber As Long
-    Private blnAutoProjects As Boolean
-    Private dtePickerStartDate As Date
-    Private dtePickerEndDate As Date
 
-    Private blnScaleRead As Boolean
-    Private strScaleFolder As String
 
-    Private oSerialNumbersAdjusts As clSerialNumbersAdjusts
 
-    Private blnSerialTypes As Boolean
 
-    Private oAuthorizeTracking As clAuthorizeTracking
 
-    Private blnRecordInProgress As Boolean
 
-    Private listInvBinExt As List(Of InvBinExt)
-    Private listInvBinExtRowId As List(Of InvBinExt)
 
-    Private bitManPromtekRead As Boolean
-    Private blnAllowNegInv As Boolean
 
-    Private blnWorkCentreExists As Boolean
 
-    Private blnAutoCenters As Boolean
-    Private blnCenterAllocPerc As Boolean
 
     Friend WithEvents cboWorkCentre As System.Windows.Forms.ComboBox
     Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton

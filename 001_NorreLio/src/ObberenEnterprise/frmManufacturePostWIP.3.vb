@@ -4,8 +4,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufacturePostWIP
     Inherits System.Windows.Forms.Form
 
-    Private blnLoadComponent As Boolean
-    Private intRowId As Integer
 
     Friend WithEvents tpgMachinery As TabPage
 
@@ -328,7 +326,7 @@ Partial Public Class frmManufacturePostWIP
                     If (sdrData.IsDBNull(3)) Then
                         ovrRow.Item(2) = CStr(sdrData.Item(1))
                     Else
-                        ovrRow.Item(2) = NorreLio.Obberen.Common.Settings.mSysFunctions.
+                        ovrRow.Item(2) = NorreLio.Palladium.Common.Settings.mSysFunctions.
                              GetAccountNumberForDisplay(CStr(sdrData.Item(1)), CInt(sdrData.Item(3)))
                     End If
                     ovrRow.Item(3) = CStr(sdrData.Item(2))

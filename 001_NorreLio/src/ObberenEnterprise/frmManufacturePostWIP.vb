@@ -15,7 +15,6 @@ Partial Public Class frmManufacturePostWIP
     ''' When False, over and under issue are rejected. When True, over issue asks for confirmation
     ''' and under issue is accepted.
     ''' </summary>
-    Private blnOverUnder As Boolean
     Friend WithEvents flxLabour As C1.Win.C1FlexGrid.C1FlexGrid
 #End Region
 

@@ -1,9 +1,9 @@
-Imports Obberen.Common
-Imports Obberen.Common.WinDatFile
-Imports Obberen.DAL
-Imports Obberen.Controls
-Imports Obberen.DataAccess.Repository
-Imports Obberen.Entities
+Imports Palladium.Common
+Imports Palladium.Common.WinDatFile
+Imports Palladium.DAL
+Imports Palladium.Controls
+Imports Palladium.DataAccess.Repository
+Imports Palladium.Entities
 Imports NorreLio.PalladiumEnterprise.PalAlertMessage
 Imports NorreLio.PalladiumEnterprise.clCommon
 Imports NorreLio.PalladiumEnterprise.clEapHLComponents

@@ -1,13 +1,11 @@
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common.Tax
+Imports NorreLio.Palladium.Common.Tax
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmPaymentApprovals
 	Inherits System.Windows.Forms.Form
 
-	Private blnLoading As Boolean
 	Private oTaxCodes As clTaxCodes
-	Private strTempGuid As String
 
 	Friend WithEvents txtVendNumber As System.Windows.Forms.TextBox
 	Friend WithEvents cboWTTaxCodeHidden As System.Windows.Forms.ComboBox

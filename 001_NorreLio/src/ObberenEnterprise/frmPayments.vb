@@ -1,11 +1,11 @@
 Imports C1.Win.C1FlexGrid
 Imports DevExpress.XtraRichEdit.Model
-Imports Obberen.DAL
+Imports Palladium.DAL
 Imports NorreLio.Palladium.Common.Settings
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.ViewModels
-Imports NorreLio.Obberen.BusinessService
-Imports NorreLio.Obberen.DataAccess.Repository
+Imports NorreLio.Palladium.ViewModels
+Imports NorreLio.Palladium.BusinessService
+Imports NorreLio.Palladium.DataAccess.Repository
 Imports NorreLio.PalComLibDB
 
 
@@ -37,15 +37,8 @@ Partial Public Class frmPayments
 
     Private strVendCurrencyCode As String
     Private strBankCurrencyCode As String
-    Private blnPosted As Boolean
-    Private blnLoading As Boolean
-    Private lngPayIDLoaded As Long
     Private dtePickerStartDate As Date
     Private dtePickerEndDate As Date
-    Private blnPrePaymentChanged As Boolean
-    Private blnWTChanged As Boolean
-    Private blnAutoMatchClick As Boolean
-    Private blnRecordInProgress As Boolean
 
 #End Region
 
@@ -543,13 +536,13 @@ Partial Public Class frmPayments
             cmdC.ExecuteNonQuery()
 
             'Delete any scanned attachment of the reversed payment document if it exists
-            Dim objDAL As New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
-            Dim objDocumentSearch As New Global.Obberen.DAL.Document()
+            Dim objDAL As New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+            Dim objDocumentSearch As New Global.Palladium.DAL.Document()
             ' Attachments are matched by the source document number.
             objDocumentSearch.strDocumentNumber = txtSourceDoc.Text
 
             'DAL object does NOT support transactions
-            Dim listDocuments As List(Of Global.Obberen.DAL.Document) = objDAL.Documents_Search(objDocumentSearch)
+            Dim listDocuments As List(Of Global.Palladium.DAL.Document) = objDAL.Documents_Search(objDocumentSearch)
 
             For Each objDocument In listDocuments
                 objDAL.Documents_Delete(objDocument.lngDocumentID.Value)

@@ -1,6 +1,6 @@
 #Region " Imports "
 Option Explicit On 
-Imports Obberen.DAL
+Imports Palladium.DAL
 #End Region
 
 Namespace NorreLio.PalladiumEnterprise
@@ -11,7 +11,6 @@ Partial Friend Class frmPurchases
     Private strVendCurrencyCode As String               ' Vendor's Currency Code
     Private blnAdjustingRQ As Boolean                   ' Indicates whether a requisition is being adjusted
     Private oAuthorizeTracking As clAuthorizeTracking
-    Private strLastApprover As String
     Private blnRecordInProgress As Boolean
     Private listPurchaseTargetBudgetCalculation As List(Of InvPurchaseTargetBudgetInfo)
     Private strDeclineReasonCode As String

@@ -16,12 +16,10 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Friend Class frmPurchases
     Inherits System.Windows.Forms.Form
 #Region " Common "
-    Private blnPosted As Boolean
     ''' <summary>
     ''' When True, the confirmation prompt is skipped, as for removals requested from the online
     ''' store.
     ''' </summary>
-    Private blnEComRemove As Boolean
     Friend TransactionType As PurchaseType
 
 #End Region

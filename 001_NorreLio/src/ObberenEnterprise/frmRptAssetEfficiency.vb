@@ -317,12 +317,12 @@ Public Class frmRptAssetEfficiency
             ' Only the asset list is checked. The exception goes to the Catch below, which reports
             ' it and reopens the setup dialog.
             If dsReport.tblAssets.Rows.Count = 0 Then
-                Throw New NorreLio.Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                Throw New NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
 
             ' Both tables are copied into the report's own dataset before the viewer renders it.
             aReport.DsAssetEfficiency1.Merge(dsReport)
-            aReport.CoName.Value = NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName
+            aReport.CoName.Value = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
             aReport.ReportFooter.Value = PL_ReportFooter
             aReport.StartDate.Value = OptionsForm.dtpStart.Value
             aReport.FinishDate.Value = OptionsForm.dtpFinish.Value
@@ -344,23 +344,23 @@ Public Class frmRptAssetEfficiency
     Private Sub tsmEmail_PDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_PDF.Click
         ' The email and export handlers differ only in the third argument, True for email and
         ' False for export. The title is the company name followed by this window's caption.
-        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
+        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
-        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
+        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
     Private Sub tsmEmail_Word_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Word.Click
-        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
+        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
 
     End Sub
     Private Sub tsmExport_PDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_PDF.Click
-        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
+        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
-        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
+        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
     Private Sub tsmExport_Word_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Word.Click
-        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
+        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 End Class
 End Namespace

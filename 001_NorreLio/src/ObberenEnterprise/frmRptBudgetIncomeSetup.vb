@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptBudgetIncomeSetup
 

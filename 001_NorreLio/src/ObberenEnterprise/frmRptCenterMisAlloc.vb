@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise

@@ -165,7 +165,7 @@ Public Class frmRptCreditNoteReason
             ' An empty result is raised as an error. The Catch below shows it and then reopens the
             ' options dialog.
             If ds.Tables(0).Rows.Count = 0 Then
-                Throw New Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                Throw New Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
 
             '#### AR Report Export Start ####

@@ -3,17 +3,17 @@ Imports System.Data.SqlClient
 
 Imports GrapeCity.ActiveReports.Document.Section
 
-Imports Obberen.Constants
-Imports NorreLio.Obberen.Enums
+Imports Palladium.Constants
+Imports NorreLio.Palladium.Enums
 
 Imports NorreLio.Palladium.Common.Settings
-Imports Obberen.DataAccess.Constants.Common.Settings
+Imports Palladium.DataAccess.Constants.Common.Settings
 Imports NorreLio.Palladium.Common.Settings.Constants
 
-Imports Obberen.DataAccess.Constants.Sales
-Imports Obberen.DataAccess.Constants.Finance
-Imports Obberen.DataAccess.Constants.Settings.Accounting
-Imports Obberen.DataAccess.Constants.Settings.Security
+Imports Palladium.DataAccess.Constants.Sales
+Imports Palladium.DataAccess.Constants.Finance
+Imports Palladium.DataAccess.Constants.Settings.Accounting
+Imports Palladium.DataAccess.Constants.Settings.Security
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmRptCustAgedR

@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.UserInterface
+Imports NorreLio.Palladium.UserInterface
 Imports System.Data.SqlClient
 
 Namespace NorreLio.PalladiumEnterprise
@@ -12,9 +12,9 @@ Public Class frmRptGeneralSetup
     ''' Defaults used until the journal tables are read. With the previous year starting on day D,
     ''' the historical range defaults to D minus one year through D minus one day.
     ''' </summary>
-    Dim dteMaxJourDateLY As Date = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYEnded                   'Default date to last year ending date
-    Dim dteMinJourDateHist As Date = DateAdd(DateInterval.Year, -1, NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted)
-    Dim dteMaxJourDateHist As Date = DateAdd(DateInterval.Day, -1, NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted)
+    Dim dteMaxJourDateLY As Date = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded                   'Default date to last year ending date
+    Dim dteMinJourDateHist As Date = DateAdd(DateInterval.Year, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
+    Dim dteMaxJourDateHist As Date = DateAdd(DateInterval.Day, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
     ''' <summary>
     ''' Set from tblAcctHist when a historical year is chosen, and used to filter tblAccountsHist.
     ''' </summary>
@@ -47,12 +47,12 @@ Public Class frmRptGeneralSetup
                         ' is true and CDate throws; the Catch below then applies the fallback.
                         dteMaxJourDate = CDate(Read.Item(0))
                     Else
-                        dteMaxJourDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
+                        dteMaxJourDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
                     End If
                     Read.Close()
                 End Using
             Catch
-                dteMaxJourDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
+                dteMaxJourDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
             End Try
 
             'Previous Year Journal Last Date
@@ -105,10 +105,10 @@ Public Class frmRptGeneralSetup
                 cboHistoryYear.Items.Clear()
             End Try
         Catch ex As Exception
-            dteMaxJourDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
-            dteMaxJourDateLY = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYEnded
-            dteMinJourDateHist = DateAdd(DateInterval.Year, -1, NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted)
-            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted)
+            dteMaxJourDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
+            dteMaxJourDateLY = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
+            dteMinJourDateHist = DateAdd(DateInterval.Year, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
+            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
         Finally
             Try
                 ' Load leaves the shared connection closed, and failures while closing are
@@ -121,9 +121,9 @@ Public Class frmRptGeneralSetup
         ' Clamps each latest date into its own year so it can serve as the default finish date.
         ' For the previous year, a date before its start falls back to its end. The historical
         ' default is the day before the previous year began.
-        If dteMaxJourDate < NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan Then dteMaxJourDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
-        If dteMaxJourDateLY < NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted Then dteMaxJourDateLY = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYEnded
-        If dteMaxJourDateHist < DateAdd(DateInterval.Year, -1, NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted) Then dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted)
+        If dteMaxJourDate < NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then dteMaxJourDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
+        If dteMaxJourDateLY < NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted Then dteMaxJourDateLY = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
+        If dteMaxJourDateHist < DateAdd(DateInterval.Year, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted) Then dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
 
         ' Runs only when no year option is set yet. Checking optCurrentYear fires its handler,
         ' which sets the date range and loads the list. Checking optAll then disables the list and
@@ -298,11 +298,11 @@ Public Class frmRptGeneralSetup
             dtpFinish.MinDate = PL_MinDate
             dtpFinish.MaxDate = PL_MaxDate
 
-            dtpStart.MinDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
-            dtpStart.MaxDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearEnds
-            dtpFinish.MinDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
-            dtpFinish.MaxDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearEnds
-            dtpStart.Value = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan
+            dtpStart.MinDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
+            dtpStart.MaxDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
+            dtpFinish.MinDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
+            dtpFinish.MaxDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
+            dtpStart.Value = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
             ' Finish defaults to the latest current-year journal date, never earlier than the year
             ' start because of the clamp in Load.
             dtpFinish.Value = dteMaxJourDate
@@ -323,11 +323,11 @@ Public Class frmRptGeneralSetup
             dtpFinish.MinDate = PL_MinDate
             dtpFinish.MaxDate = PL_MaxDate
 
-            dtpStart.MinDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted
-            dtpStart.MaxDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYEnded
-            dtpFinish.MinDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted
-            dtpFinish.MaxDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYEnded
-            dtpStart.Value = NorreLio.Obberen.Common.Settings.mSysVariables.dteLYStarted
+            dtpStart.MinDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted
+            dtpStart.MaxDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
+            dtpFinish.MinDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted
+            dtpFinish.MaxDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
+            dtpStart.Value = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted
             ' Finish defaults to the latest previous-year journal date, or dteLYEnded when none
             ' was read.
             dtpFinish.Value = dteMaxJourDateLY

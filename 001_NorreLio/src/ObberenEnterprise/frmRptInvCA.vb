@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
 Imports GrapeCity.ActiveReports
 Imports GrapeCity.ActiveReports.Export.Excel.Section
@@ -279,7 +279,7 @@ Public Class frmRptInvCA
 
                 ' An empty result throws NoDataFoundException. The Catch below shows it and
                 ' reopens the options dialog, so the viewer keeps whatever it showed before.
-                If dsCA.Tables(0).Rows.Count = 0 Then Throw New Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                If dsCA.Tables(0).Rows.Count = 0 Then Throw New Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
 
                 ' A separate report instance is built for Excel output before the on-screen report
                 ' is loaded. The merge and footer values are repeated on each instance because
@@ -566,7 +566,7 @@ Public Class frmRptInvCA
                     rdr.Close()
                 End Using
 
-                If dsCA.Tables(0).Rows.Count = 0 Then Throw New Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                If dsCA.Tables(0).Rows.Count = 0 Then Throw New Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
 
                 Call LoadReportToExport(dsCA)
 

@@ -188,7 +188,7 @@ Public Class frmRptInvLedger
                 ' An empty result throws NoDataFoundException. The catch block turns it into an
                 ' error dialog followed by the setup dialog.
                 If ds.Tables(0).Rows.Count = 0 Then
-                    Throw New Global.NorreLio.Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                    Throw New Global.NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
                 Else
                     'Build a copy of the report for exporting
                     LoadReportToExport(ds)
@@ -305,7 +305,7 @@ Public Class frmRptInvLedger
 
 
                 If ds.Tables(0).Rows.Count = 0 Then
-                    Throw New Global.NorreLio.Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                    Throw New Global.NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
                 Else
                     'Build a copy of the report for exporting
                     LoadReportToExport(ds)

@@ -1,8 +1,8 @@
-Imports NorreLio.Obberen.Common
-Imports NorreLio.Obberen.DataAccess
-Imports NorreLio.Obberen.BusinessService
-Imports NorreLio.Obberen.Entities
-Imports NorreLio.Obberen.ViewModels
+Imports NorreLio.Palladium.Common
+Imports NorreLio.Palladium.DataAccess
+Imports NorreLio.Palladium.BusinessService
+Imports NorreLio.Palladium.Entities
+Imports NorreLio.Palladium.ViewModels
 Imports System.Data.SqlClient
 
 Namespace NorreLio.PalladiumEnterprise

@@ -24,7 +24,7 @@ Public Class frmRptInvSynSetup
             Me.optCurrent.Checked = True
             ' MinDate must be set before Value, because a Value below MinDate throws.
             Me.dtpAsAt.MinDate = mSystemVariables.PL_MinDate
-            Me.dtpAsAt.Value = NorreLio.Obberen.Common.Settings.mSysVariables.dteSessionDate
+            Me.dtpAsAt.Value = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
             Me.optActiveItems.Checked = True
         End If
 

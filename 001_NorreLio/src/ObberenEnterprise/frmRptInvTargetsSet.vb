@@ -1,4 +1,4 @@
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptInvTargetsSet

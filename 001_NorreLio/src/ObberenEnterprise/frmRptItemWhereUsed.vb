@@ -310,7 +310,7 @@ Public Class frmRptItemWhereUsed
         aReportExport = New arItemWhereUsed
         aReportExport.DsItemWhereUsed1.Merge(dataSet)
 
-        aReportExport.CoName.Value = NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName
+        aReportExport.CoName.Value = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
         aReportExport.ReportFooter.Value = mSystemVariables.PL_ReportFooter
 
         Dim txtBox As New GrapeCity.ActiveReports.SectionReportModel.TextBox

@@ -18,12 +18,12 @@ Public Class frmRptManWIPSetup
             'Set Defaults
 
             'Dates
-            dtpStart.Value = NorreLio.Obberen.Common.Settings.mSysVariables.dteSessionDate
+            dtpStart.Value = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
             ' Setting dtpStart.Value above already fired dtp_ValueChanged, so the jobs list is
             ' loaded before the limits and options below are set.
-            dtpStart.MaxDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearEnds
-            dtpFinish.Value = NorreLio.Obberen.Common.Settings.mSysVariables.dteSessionDate
-            dtpFinish.MaxDate = NorreLio.Obberen.Common.Settings.mSysVariables.dteCurrentYearEnds
+            dtpStart.MaxDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
+            dtpFinish.Value = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
+            dtpFinish.MaxDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
 
             'Radio Buttons 
             optSummary.Checked = True 'summary
@@ -529,7 +529,7 @@ Public Class frmRptManWIPSetup
             cmd.Parameters.AddWithValue("@SQStart", dtpStart.Value)
             cmd.Parameters.AddWithValue("@SQEnd", dtpFinish.Value)
             ' Only jobs of the closed type are listed.
-            cmd.Parameters.AddWithValue("@SQType", NorreLio.Obberen.Common.Settings.mEntEnums.PL_JobCloseType.Closed)
+            cmd.Parameters.AddWithValue("@SQType", NorreLio.Palladium.Common.Settings.mEntEnums.PL_JobCloseType.Closed)
 
             Using dr As SqlDataReader = cmd.ExecuteReader
                 Do While dr.Read

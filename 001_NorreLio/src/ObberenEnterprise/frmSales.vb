@@ -1,33 +1,26 @@
 Imports System.Runtime.ExceptionServices
-Imports Obberen.ViewModels
+Imports Palladium.ViewModels
 Imports OpenPop
 Imports System.Linq
 Imports C1.Win.C1FlexGrid
-Imports Obberen.BusinessService
+Imports Palladium.BusinessService
 Imports System.Globalization
-Imports Obberen.Common.Enums
-Imports Obberen.DAL
-Imports Obberen.Views.CRM
+Imports Palladium.Common.Enums
+Imports Palladium.DAL
+Imports Palladium.Views.CRM
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
-    Private crmWinDBCallViewModel As CRMWinDBCallViewModel
-    Private blnConvertingDA As Boolean
-    Private blnConvertingReq As Boolean
     Friend TransactionType As SalesType
     Public blnLoadingInv As Boolean  'flag to know that invoice is loading or not.. so that edit event of assign loc button dont check for other checks that are used after loading of invoice
-    Dim intRowId As Integer
     ''' <summary>
     ''' Available quantity per warehouse bin, adjusted as rows take or return stock.
     ''' </summary>
-    Dim listInvBinExt As List(Of InvBinExt)
     ''' <summary>
     ''' Bin assignments keyed by grid row through intRowId.
     ''' </summary>
-    Dim listInvBinExtRowId As List(Of InvBinExt)
-    Dim listInvBinExtRowIdBOM As List(Of InvBinExt)
     Dim listAllowDeliveryDays As List(Of String)
     Dim blnDeliveryAdvice As Boolean
     Dim _cRMCount As Integer
@@ -36,7 +29,7 @@ Partial Public Class frmSales
     Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
     Friend WithEvents txtCustNumber As System.Windows.Forms.TextBox
     Friend WithEvents flxSales As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents dtpReqDate As Obberen.Controls.ExtendedDateTimePicker
+    Friend WithEvents dtpReqDate As Palladium.Controls.ExtendedDateTimePicker
     Friend WithEvents btnCRM As ToolStripButton
 
     ''' <summary>

@@ -20,7 +20,7 @@ Public Class frmSalesDocInfo
     Private strEmail As String = String.Empty
     Private strVATNo As String = String.Empty
     Private strINVFormDocName As String = String.Empty
-    Private dal As Global.Obberen.DAL.DAL
+    Private dal As Global.Palladium.DAL.DAL
 
 #End Region
 
@@ -41,7 +41,7 @@ Public Class frmSalesDocInfo
         lblCust.Text = mSystemVariables.PL_NameCustomer & ":"
         ' The data access object created here is what CreatePODFiles relies on. POD attachment
         ' fails if the form is used before Load has run.
-        dal = New Global.Obberen.DAL.DAL(NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        dal = New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
         Dim DpiX As Integer
         Dim DpiY As Integer
@@ -136,7 +136,7 @@ Public Class frmSalesDocInfo
             ' session date of the 10th, due on the 10th is current and due on the 9th is overdue.
             Dim cmdHeader As New SqlClient.SqlCommand("SELECT ISNULL(tblCustTrans.strJEDocID, ISNULL(tblInvoiceDoc.strInvDocID, tblCustTrans.strInvDepNumber)) AS strDocID, CASE WHEN ISNULL(tblCustTrans.strJEDocID, '') <> '' THEN '' ELSE ISNULL(tblCustTrans.strInvDepNumber, '') END AS strReference, tblCustTrans.dteJournalDate, ISNULL(tblInvoiceDoc.dteRequired, tblCustTrans.dteDueDate), CASE tblCustTrans.bitIsForeign WHEN 0 THEN tblCustTrans.decInvAmount ELSE tblCustTrans.decInvAmountF END AS Total, CASE tblCustTrans.bitIsForeign WHEN 0 THEN SUM(tblCustTransDT.decAmount) ELSE SUM(tblCustTransDT.decAmountF) END AS AmountDue, CASE WHEN tblCustTrans.dteDueDate >= @SQAsAt THEN CASE tblCustTrans.bitIsForeign WHEN 0 THEN SUM(tblCustTransDT.decAmount) ELSE SUM(tblCustTransDT.decAmountF) END ELSE 0 END AS CurrentDueTotal, tblCustTrans.dteDueDate, CASE WHEN tblCustTrans.dteDueDate < @SQAsAt THEN CASE tblCustTrans.bitIsForeign WHEN 0 THEN SUM(tblCustTransDT.decAmount) ELSE SUM(tblCustTransDT.decAmountF) END ELSE 0 END AS OverdueTotal, ISNULL(tblInvoiceDoc.strTerm, '') AS Term FROM tblCustTrans INNER JOIN tblCustTransDT ON tblCustTransDT.lngCustTrID = tblCustTrans.lngCustTrID LEFT JOIN tblInvoiceDoc ON tblInvoiceDoc.strInvDocID = tblCustTrans.strInvDocID WHERE tblCustTrans.decInvAmount <> 0 AND ISNULL(tblInvoiceDoc.bitIsFromWorkshop, 0) = 0 AND tblCustTrans.bitSettled = 0 AND tblCustTrans.strCustName = @SQstrCustName GROUP BY tblInvoiceDoc.strInvDocID, tblCustTrans.strJEDocID, tblCustTrans.strInvDepNumber, tblCustTrans.dteJournalDate, tblInvoiceDoc.dteRequired, tblCustTrans.dteDueDate, tblCustTrans.bitIsForeign, tblCustTrans.decInvAmount, tblCustTrans.decInvAmountF, tblInvoiceDoc.strTerm ORDER BY strDocID", cn)
             cmdHeader.Parameters.AddWithValue("@SQstrCustName", txtCustNumber.Text)
-            cmdHeader.Parameters.AddWithValue("@SQAsAt", NorreLio.Obberen.Common.Settings.mSysVariables.dteSessionDate)
+            cmdHeader.Parameters.AddWithValue("@SQAsAt", NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate)
 
             Using drHeader As SqlClient.SqlDataReader = cmdHeader.ExecuteReader
                 Do While drHeader.Read
@@ -523,11 +523,11 @@ Public Class frmSalesDocInfo
                         ' parameters and data are set on this instance.
                         rpt.Load(form, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
-                        Dim ds As dsInvoice = uFillDataInvoice(NorreLio.Obberen.Common.Settings.mSysVariables.PL_LogoARInvoices, strDocNo)
+                        Dim ds As dsInvoice = uFillDataInvoice(NorreLio.Palladium.Common.Settings.mSysVariables.PL_LogoARInvoices, strDocNo)
                         If ds.Tables(0).Rows.Count = 0 Then
                             ' Throwing here aborts the whole email, so no mail is sent even if
                             ' earlier invoices exported without error.
-                            Throw New Obberen.Common.Settings.NoDataFoundException( _
+                            Throw New Palladium.Common.Settings.NoDataFoundException( _
                                         "The report requested was blank and therefore cancelled.")
                         End If
                         rpt.SetDataSource(ds)
@@ -536,7 +536,7 @@ Public Class frmSalesDocInfo
 
                         Using drCoInfo As SqlClient.SqlDataReader = cmdCoInfo.ExecuteReader
                             If Not drCoInfo.HasRows Then
-                                Throw New Obberen.Common.Settings.NoDataFoundException( _
+                                Throw New Palladium.Common.Settings.NoDataFoundException( _
                                             "Company Info is Missing.")
                             End If
 
@@ -629,9 +629,9 @@ Public Class frmSalesDocInfo
 
                         rpt.Load(form, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
-                        Dim ds As dsInvoice = uFillDataInvoice(NorreLio.Obberen.Common.Settings.mSysVariables.PL_LogoARInvoices, strDocNo)
+                        Dim ds As dsInvoice = uFillDataInvoice(NorreLio.Palladium.Common.Settings.mSysVariables.PL_LogoARInvoices, strDocNo)
                         If ds.Tables(0).Rows.Count = 0 Then
-                            Throw New Obberen.Common.Settings.NoDataFoundException( _
+                            Throw New Palladium.Common.Settings.NoDataFoundException( _
                                         "The report requested was blank and therefore cancelled.")
                         End If
                         rpt.SetDataSource(ds)
@@ -640,7 +640,7 @@ Public Class frmSalesDocInfo
 
                         Using drCoInfo As SqlClient.SqlDataReader = cmdCoInfo.ExecuteReader
                             If Not drCoInfo.HasRows Then
-                                Throw New Obberen.Common.Settings.NoDataFoundException( _
+                                Throw New Palladium.Common.Settings.NoDataFoundException( _
                                             "Company Info is Missing.")
                             End If
 
@@ -723,10 +723,10 @@ Public Class frmSalesDocInfo
                 ' The recipient is the invoice email address read in GetCustomerDescription.
                 Dim ems As New clEmail()
                 ' receiverEmail, Subject
-                ems.SendMail(strEmail, "Invoices from: " & NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName,
+                ems.SendMail(strEmail, "Invoices from: " & NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName,
                              FormsSets.ReceivablesEmailOverdueInvoices, "", strPDFFiles, Nothing, False)
             Else
-                Throw New Obberen.Common.Settings.InvalidUserOperationException( _
+                Throw New Palladium.Common.Settings.InvalidUserOperationException( _
                                 "No sales documents to email.")
             End If
 
@@ -889,12 +889,12 @@ Public Class frmSalesDocInfo
         Try
             Dim iCount As Integer = 1
             Dim retList As New List(Of String)
-            Dim lstDocs As New List(Of Global.Obberen.DAL.Document)
-            Dim strDoc As New Global.Obberen.DAL.Document With {.strDocumentNumber = strDocumentNumber, .strType = "POD"}
+            Dim lstDocs As New List(Of Global.Palladium.DAL.Document)
+            Dim strDoc As New Global.Palladium.DAL.Document With {.strDocumentNumber = strDocumentNumber, .strType = "POD"}
 
             lstDocs = dal.Documents_Search(strDoc)
 
-            For Each doc As Global.Obberen.DAL.Document In lstDocs
+            For Each doc As Global.Palladium.DAL.Document In lstDocs
                 Dim extension As String = System.IO.Path.GetExtension(doc.strFileName)
                 Dim fileName As String = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "\" & strDocumentNumber & "_" & iCount.ToString & "_POD" & extension
 

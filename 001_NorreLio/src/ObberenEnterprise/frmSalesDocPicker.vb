@@ -5,8 +5,8 @@ Imports System.Windows.Forms
 Imports System.ComponentModel
 Imports System.Threading
 Imports System.Data.OleDb
-Imports Obberen.Common
-Imports Obberen.Entities
+Imports Palladium.Common
+Imports Palladium.Entities
 Imports RennoLia
 
 Namespace NorreLio.PalladiumEnterprise
@@ -93,30 +93,10 @@ Partial Friend Class frmSalesDocPicker
     ''' </summary>
     Friend strPickedDocNumber As String
     Friend strPickedCustName As String
-    Dim blnBookmarks As Boolean
-    Dim blnIsFreehandQuote As Boolean
-    Dim blnIsConverting As Boolean
-    Dim strFirstSelectedCustomer As String
-    Dim strFirstSelectedDepartment As String
-    Dim strFirstSelectedTerm As String
-    Dim strFirstSelectedSalesPerson As String
-    Dim strFirstSelectedDelMethod As String
-    Dim decFirstSelectedDiscPerc As Decimal
-    Dim decFirstSelectedDelCost As Decimal
-    Dim blnAllowMultiple As Boolean
-    Dim blnCriteriaWorkflow As Boolean
-    Dim strCustomerNumber As String
-    Dim blnSPLineLevel As Boolean
-    Dim strCurrency As String
-    Dim blnIsFirstLayBySelected As Object
-    Dim blnFormLoading As Boolean
-    Dim dal As Global.Obberen.DAL.DAL
+    Dim dal As Global.Palladium.DAL.DAL
     Dim OriginalQty As Decimal
-    Dim bitInvokeOrderVerification As Boolean
     ''' <summary>
     ''' Public, so code outside this assembly can also set or read it.
     ''' </summary>
-    Public blnMultipleSelection As Boolean
-    Dim blnIsFirstRun As Boolean
 End Class
 End Namespace

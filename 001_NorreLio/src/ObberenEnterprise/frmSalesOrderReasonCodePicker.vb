@@ -2,7 +2,7 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmSalesOrderReasonCodePicker
 
     Private Sub frmSalesOrderReasonCodePicker_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        tslCoName.Text = Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName
+        tslCoName.Text = Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
         RefreshForm()
     End Sub
 

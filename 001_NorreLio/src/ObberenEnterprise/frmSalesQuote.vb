@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
-Imports Obberen.Controls
-Imports Obberen.Controls.mdlStrings
-Imports Obberen.Common.DataTypes
+Imports Palladium.Controls
+Imports Palladium.Controls.mdlStrings
+Imports Palladium.Common.DataTypes
 
 Namespace NorreLio.PalladiumEnterprise
 

@@ -1,13 +1,13 @@
 Imports System.Data.SqlClient
 Imports C1.Win.C1FlexGrid
 Imports RennoLia
-Imports Obberen.Common
-Imports Obberen.Common.Helpers
-Imports NorreLio.Obberen.Common.Tax
+Imports Palladium.Common
+Imports Palladium.Common.Helpers
+Imports NorreLio.Palladium.Common.Tax
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise.clsInventory
-Imports NorreLio.Obberen.Common.Logger
-Imports NorreLio.Obberen.Common.Data
+Imports NorreLio.Palladium.Common.Logger
+Imports NorreLio.Palladium.Common.Data
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmWHReceiving

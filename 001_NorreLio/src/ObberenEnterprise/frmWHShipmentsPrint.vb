@@ -1,12 +1,12 @@
 Imports System.Reflection
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
-Imports NorreLio.Obberen.Common.Varios
-Imports NorreLio.Obberen.BusinessService
-Imports NorreLio.Obberen.Entities
+Imports NorreLio.Palladium.Common.Varios
+Imports NorreLio.Palladium.BusinessService
+Imports NorreLio.Palladium.Entities
 Imports System.Data.SqlClient
 Imports My.Resources
-Imports NorreLio.Obberen.ViewModels
+Imports NorreLio.Palladium.ViewModels
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>

@@ -3,7 +3,7 @@ Imports DevExpress.Xpf.Editors.Validation
 Imports DevExpress.Xpf.Editors
 Imports System.Windows.Controls
 Imports DevExpress.Xpf.LayoutControl
-Imports Obberen.DAL
+Imports Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucBankManagerMapping
@@ -75,7 +75,7 @@ Partial Public Class ucBankManagerMapping
                     ' General Ledger and Bank Transfer input is first converted to an account
                     ' number. If the conversion throws, the raw text is used instead, so a match
                     ' on the description still works.
-                    cmd.Parameters.AddWithValue("@strText", NorreLio.Obberen.Common.Settings.mSysFunctions.GetAccountNumber(strinput))
+                    cmd.Parameters.AddWithValue("@strText", NorreLio.Palladium.Common.Settings.mSysFunctions.GetAccountNumber(strinput))
                 Catch ex As Exception
                     cmd.Parameters.AddWithValue("@strText", strinput)
                 End Try
@@ -178,9 +178,9 @@ Partial Public Class ucBankManagerMapping
             ' Tax codes apply only to General Ledger mappings. Every other account type stores an
             ' empty tax code.
             If cboAccountTypes.Text = "General Ledger" Then
-                Dim txexemp As New NorreLio.Obberen.Common.Tax.clTaxExemptions
-                Dim txrecc As New NorreLio.Obberen.Common.Tax.clTaxCodes(NorreLio.Obberen.Common.Tax.modTxFunctions.PL_TaxType.Purchase, cn)
-                Dim txpayc As New NorreLio.Obberen.Common.Tax.clTaxCodes(NorreLio.Obberen.Common.Tax.modTxFunctions.PL_TaxType.Receivables, cn)
+                Dim txexemp As New NorreLio.Palladium.Common.Tax.clTaxExemptions
+                Dim txrecc As New NorreLio.Palladium.Common.Tax.clTaxCodes(NorreLio.Palladium.Common.Tax.modTxFunctions.PL_TaxType.Purchase, cn)
+                Dim txpayc As New NorreLio.Palladium.Common.Tax.clTaxCodes(NorreLio.Palladium.Common.Tax.modTxFunctions.PL_TaxType.Receivables, cn)
 
 ' This value appears in the error title in PROD builds.
 TryGLAgain:     selectedIndex = 200
@@ -197,7 +197,7 @@ TryGLAgain:     selectedIndex = 200
                                     txtTaxDesc.Text = txpayc.Code(x).Description
                                 End If
                                 If txtTaxCode.Text = txpayc.Code(x).Code And txtTaxDesc.Text = txpayc.Code(x).Description Then
-                                    Dim dummy As New NorreLio.Obberen.Common.Tax.clTaxLine(txpayc, txexemp)
+                                    Dim dummy As New NorreLio.Palladium.Common.Tax.clTaxLine(txpayc, txexemp)
                                     dummy.InputTaxCode = txpayc.Code(x).Code
                                     If Not dummy.LineNotValid Then
                                         If dummy.ReturnTaxIncluded Or dummy.ReturnTotalRate = 0 Then
@@ -210,7 +210,7 @@ TryGLAgain:     selectedIndex = 200
                             End If
                             ' The picker list holds only the codes that pass the same tax-included
                             ' or zero-rate test.
-                            Dim dummy2 As New NorreLio.Obberen.Common.Tax.clTaxLine(txrecc, txexemp)
+                            Dim dummy2 As New NorreLio.Palladium.Common.Tax.clTaxLine(txrecc, txexemp)
                             dummy2.InputTaxCode = txrecc.Code(x).Code
                             If Not dummy2.LineNotValid Then
                                 If dummy2.ReturnTaxIncluded Or dummy2.ReturnTotalRate = 0 Then
@@ -226,7 +226,7 @@ TryGLAgain:     selectedIndex = 200
                                     txtTaxDesc.Text = txrecc.Code(x).Description
                                 End If
                                 If txtTaxCode.Text = txrecc.Code(x).Code And txtTaxDesc.Text = txrecc.Code(x).Description Then
-                                    Dim dummy As New NorreLio.Obberen.Common.Tax.clTaxLine(txrecc, txexemp)
+                                    Dim dummy As New NorreLio.Palladium.Common.Tax.clTaxLine(txrecc, txexemp)
                                     dummy.InputTaxCode = txrecc.Code(x).Code
                                     If Not dummy.LineNotValid Then
                                         If dummy.ReturnTaxIncluded Or dummy.ReturnTotalRate = 0 Then
@@ -237,7 +237,7 @@ TryGLAgain:     selectedIndex = 200
                                     End If
                                 End If
                             End If
-                            Dim dummy2 As New NorreLio.Obberen.Common.Tax.clTaxLine(txrecc, txexemp)
+                            Dim dummy2 As New NorreLio.Palladium.Common.Tax.clTaxLine(txrecc, txexemp)
                             dummy2.InputTaxCode = txrecc.Code(x).Code
                             If Not dummy2.LineNotValid Then
                                 If dummy2.ReturnTaxIncluded Or dummy2.ReturnTotalRate = 0 Then

@@ -1,4 +1,4 @@
-Imports Obberen.DAL
+Imports Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
@@ -18,7 +18,7 @@ Public Class ucBankManagerSplit
     Dim blnCenterCalledByAuto As Boolean = False
     Dim intDefUpdateBank As Integer = 0
     Dim blnAllowLinkedJE As Boolean = False
-    Dim GLRPJDeptRequired As Obberen.Common.Settings.mEnums.PL_DepartmentReq
+    Dim GLRPJDeptRequired As Palladium.Common.Settings.mEnums.PL_DepartmentReq
 
 
     Private Sub UserControl_Loaded(sender As Object, e As Windows.RoutedEventArgs)
@@ -34,9 +34,9 @@ Public Class ucBankManagerSplit
     ''' </summary>
     Sub Load()
 
-        Dim dt As New ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup)()
+        Dim dt As New ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup)()
 
-        Dim bms As New Global.Obberen.DAL.BMSetup
+        Dim bms As New Global.Palladium.DAL.BMSetup
 
         bms.strAccountTypes.Add(mSystemVariables.PL_NameCustomer)
         bms.strAccountTypes.Add(mSystemVariables.PL_NameVendors)
@@ -100,7 +100,7 @@ Public Class ucBankManagerSplit
     ''' </summary>
     Sub CalcIT()
 
-        Dim dt As ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup))
+        Dim dt As ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup))
 
         Dim total As Decimal = 0
 
@@ -137,7 +137,7 @@ Public Class ucBankManagerSplit
 
     Private Sub btnOK_Click(sender As Object, e As Windows.RoutedEventArgs)
 
-        Dim dt As ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup))
+        Dim dt As ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup))
 
         ' Recalculated here so the check uses the current row amounts, not the last value shown.
         CalcIT()
@@ -165,12 +165,12 @@ Public Class ucBankManagerSplit
 
         Dim bms As BMSetup = CType(gcSplitting.CurrentItem, BMSetup)
 
-        Dim dt As ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup))
+        Dim dt As ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup))
 
         ' With no current row, a new row is added that carries the full remaining amount.
         If IsNothing(bms) = True Then
 
-            bms = New Global.Obberen.DAL.BMSetup()
+            bms = New Global.Palladium.DAL.BMSetup()
 
             bms.strAccountTypes.Add(mSystemVariables.PL_NameCustomer)
             bms.strAccountTypes.Add(mSystemVariables.PL_NameVendors)
@@ -292,9 +292,9 @@ Public Class ucBankManagerSplit
 
         If blnAddNewLine = True Then
 
-            Dim dt As ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Obberen.DAL.BMSetup))
+            Dim dt As ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup) = CType(Me.gcSplitting.ItemsSource, ComponentModel.BindingList(Of Global.Palladium.DAL.BMSetup))
 
-            Dim bms As New Global.Obberen.DAL.BMSetup
+            Dim bms As New Global.Palladium.DAL.BMSetup
 
             bms.strAccountTypes.Add(mSystemVariables.PL_NameCustomer)
             bms.strAccountTypes.Add(mSystemVariables.PL_NameVendors)
@@ -340,7 +340,7 @@ Public Class ucBankManagerSplit
                 gcSplitting.CurrentColumn = gcSplitting.Columns(3)
                 CType(gcSplitting.CurrentColumn, System.Windows.ContentElement).Focus()
 
-                Throw New Obberen.Common.Settings.InvalidUserOperationException("Please select an account type to continue!")
+                Throw New Palladium.Common.Settings.InvalidUserOperationException("Please select an account type to continue!")
 
             End If
 
@@ -382,7 +382,7 @@ Public Class ucBankManagerSplit
 
                     Try
 
-                        strAcct = Obberen.Common.Settings.mSysFunctions.GetAccountNumber(CStr(strText))
+                        strAcct = Palladium.Common.Settings.mSysFunctions.GetAccountNumber(CStr(strText))
 
                         If strAcct.Contains("-") Then
                             ' The conversion only checks the account part. Text that is not a
@@ -397,7 +397,7 @@ Public Class ucBankManagerSplit
 
 
                         If mSystemVariables.PL_DepartmentsEnabled = True Then
-                            intDept = Obberen.Common.Settings.mSysFunctions.GetDepartmentNumber(strText)
+                            intDept = Palladium.Common.Settings.mSysFunctions.GetDepartmentNumber(strText)
                         End If
                     Catch jfj As Exception
                         GoTo SkipTheStupid
@@ -405,7 +405,7 @@ Public Class ucBankManagerSplit
 
                     ' Before the current year began, both the lookup and the picker use the
                     ' last-year account tables.
-                    If dteCurrentView < Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan Then
+                    If dteCurrentView < Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then
 
                         If blnAllowLinkedJE = False Then
                             strSQL = "SELECT intGLNumber, strDesc FROM tblAccountsLY WHERE bitInactive = 0 AND bitLinkCEarnings = 0 AND bitLinkAR = 0 AND bitLinkAP = 0 AND bitLinkDeposit = 0 AND bitLinkPrePay = 0 AND intGLNumber NOT IN (SELECT intGLAsset FROM tblAccountSets WHERE blnService = 0 AND blnBuyout = 0) AND bitInactive = 0 AND (intGroupCode = 1 OR intGroupCode = 2) AND intGLNumber = @strText AND (strCurrency = @SQHomeCurrency OR strCurrency = @SQForeignCurrency)"
@@ -439,7 +439,7 @@ Public Class ucBankManagerSplit
 
                     Try
 
-                        strAcct = Obberen.Common.Settings.mSysFunctions.GetAccountNumber(CStr(strText))
+                        strAcct = Palladium.Common.Settings.mSysFunctions.GetAccountNumber(CStr(strText))
 
                         If strAcct.Contains("-") Then
                             Dim intAcct As Integer = CInt(strAcct.Split("-"c)(0))
@@ -491,7 +491,7 @@ Public Class ucBankManagerSplit
 
                         Dim SQCmd2 As New SqlClient.SqlCommand
                         SQCmd2.Connection = cn
-                        If dteCurrentView < Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan Then
+                        If dteCurrentView < Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then
                             SQCmd2.CommandText = "SELECT COUNT(intGLNumber) FROM tblAccountsDeptLY WHERE intGLNumber = @SQAccount AND intDept = @SQDept"
                         Else
                             SQCmd2.CommandText = "SELECT COUNT(intGLNumber) FROM tblAccountsDept WHERE intGLNumber = @SQAccount AND intDept = @SQDept"
@@ -504,7 +504,7 @@ Public Class ucBankManagerSplit
                         ' falls back to the bare account number and an error is shown.
                         If CType(SQCmd2.ExecuteScalar, Integer) < 1 Then
                             gcSplitting.SetFocusedRowCellValue("AccountName", strAcct)
-                            Throw New Obberen.Common.Settings.InvalidUserOperationException("Department number not found.")
+                            Throw New Palladium.Common.Settings.InvalidUserOperationException("Department number not found.")
 
                         End If
 
@@ -557,7 +557,7 @@ SkipTheStupid:
 
                         Dim frmacct As frmAccountPicker
 
-                        If dteCurrentView < Obberen.Common.Settings.mSysVariables.dteCurrentYearBegan Then
+                        If dteCurrentView < Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then
 
                             If blnAllowLinkedJE = False Then
                                 frmacct = New frmAccountPicker(frmAccountPicker.AcctToFind.AllGLEntryNoBank, True, True, mSystemVariables.PL_HomeCurrencyCode, strText, 0, Date.MinValue, False, "", Nothing, False)

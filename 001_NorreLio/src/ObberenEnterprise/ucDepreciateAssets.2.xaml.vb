@@ -1,6 +1,6 @@
-Imports Obberen.Controls
-Imports Obberen.BusinessService
-Imports Obberen.Common
+Imports Palladium.Controls
+Imports Palladium.BusinessService
+Imports Palladium.Common
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucDepreciateAssets
@@ -25,7 +25,7 @@ Partial Public Class ucDepreciateAssets
     Friend WithEvents mnuPrint As System.Windows.Controls.MenuItem
     Friend WithEvents mnuPrintPreview As System.Windows.Controls.MenuItem
     Friend WithEvents lblDate As System.Windows.Controls.Label
-    Friend WithEvents dtpDepreciateDate As Obberen.Controls.DateEditExtended
+    Friend WithEvents dtpDepreciateDate As Palladium.Controls.DateEditExtended
     Friend WithEvents tcRepairs As System.Windows.Controls.TabControl
     Friend WithEvents tiMethod1 As System.Windows.Controls.TabItem
     ''' <summary>

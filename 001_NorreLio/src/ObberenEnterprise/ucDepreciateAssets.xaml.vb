@@ -1,12 +1,12 @@
 Imports Obberen
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
-Imports Obberen.DAL
+Imports Palladium.DAL
 Imports DevExpress.Xpf.Editors
 Imports System.Windows.Controls
 Imports DevExpress.Xpf.Grid
 Imports System.Windows.Data
-Imports NorreLio.Obberen.ViewModels.Finance.Assets
+Imports NorreLio.Palladium.ViewModels.Finance.Assets
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucDepreciateAssets

@@ -2,8 +2,8 @@ Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Documents
 Imports System.Data.SqlClient
-Imports NorreLio.Obberen.Common
-Imports Obberen.DAL
+Imports NorreLio.Palladium.Common
+Imports Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class ucRptBalSheet
@@ -27,7 +27,7 @@ Public Class ucRptBalSheet
 
     Private myDataSet As New dsBalSheet
     Public IsRedo As Boolean = False '' This variable will be set visible when something Else calls the form
-    Private dataAccess As Global.Obberen.DAL.DAL
+    Private dataAccess As Global.Palladium.DAL.DAL
     Dim lstAccountClass As List(Of String)
     Dim reportPageCount As Integer = 0
     Public aReportExport As arBalSheet
@@ -48,7 +48,7 @@ Public Class ucRptBalSheet
     Private Sub LoadQuerySegmentsData()
         Try
             If dataAccess Is Nothing Then
-                dataAccess = New Global.Obberen.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+                dataAccess = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
             End If
 
             Dim dsData As DataTable = dataAccess.ucRptLoadQuerySegmentData()
@@ -79,7 +79,7 @@ Public Class ucRptBalSheet
     Private Sub LoadQuery()
         Try
             If dataAccess Is Nothing Then
-                dataAccess = New Global.Obberen.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+                dataAccess = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
             End If
 
             aReport = New arBalSheet
@@ -262,7 +262,7 @@ Public Class ucRptBalSheet
         'Fix for ID-2020-08-13-01 --Start
         Try
             If dataAccess Is Nothing Then
-                dataAccess = New Global.Obberen.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+                dataAccess = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
             End If
 
             ' On redo the form is shown again with its earlier state. Everything below is skipped,
@@ -563,7 +563,7 @@ Public Class ucRptBalSheet
             Me.dtpAsAt.MinValue = mSystemVariables.PL_MinDate
             Me.dtpAsAt.MaxValue = mSystemVariables.PL_MaxDate
             If dataAccess Is Nothing Then
-                dataAccess = New Global.Obberen.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+                dataAccess = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
             End If
 
             Dim dsData As DataTable = dataAccess.ucRptBusinessLogicHistoryYear_4(cboHistoryYear.Text)
@@ -601,7 +601,7 @@ Public Class ucRptBalSheet
             ' returned wins. decRate is also the value Reset restores.
             decRate = 1
             If dataAccess Is Nothing Then
-                dataAccess = New Global.Obberen.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+                dataAccess = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
             End If
 
             Dim dtData As DataTable = dataAccess.ucRptBusinessLogicCurrency_5(cboCurrencyCodes.Text)

@@ -1,7 +1,7 @@
 Imports NorreLio.Palladium.Common.Settings
-Imports NorreLio.Obberen.Common
-Imports Obberen.ViewModels.ControlPanel
-Imports Obberen.Views
+Imports NorreLio.Palladium.Common
+Imports Palladium.ViewModels.ControlPanel
+Imports Palladium.Views
 
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
@@ -21,7 +21,7 @@ Public Class ucRptBudgetIncomeFSet
     ''' When True, Loaded skips its setup and OK_Button_Click opens no new viewer.
     ''' </summary>
     Public IsRedo As Boolean = False
-    Private dal As Global.Obberen.DAL.DAL
+    Private dal As Global.Palladium.DAL.DAL
     Private strProfitAfterTax As String = ""
     Private strProfitBeforeTax As String = ""
     Private strGrossProfit As String = ""
@@ -79,7 +79,7 @@ Public Class ucRptBudgetIncomeFSet
     Private Sub FetchNamingConvention()
         Dim objRow As Integer
         Dim objDT As New DataTable
-        If dal Is Nothing Then dal = New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+        If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
         objDT = dal.ucRptFetchNamingConvention
         If objDT.Rows.Count > 0 Then
             For objRow = 0 To objDT.Rows.Count - 1
@@ -97,7 +97,7 @@ Public Class ucRptBudgetIncomeFSet
     ''' </summary>
     Private Sub LoadQuerySegmentsData()
         Try
-            If dal Is Nothing Then dal = New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+            If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Dim ds As DataTable = dal.ucRptLoadQuerySegmentData()
             For intRow As Integer = 0 To ds.Rows.Count - 1
                 Dim objDR1 As DataRow = myDataSet.tblSubAcctDetails.Rows.Add()
@@ -126,7 +126,7 @@ Public Class ucRptBudgetIncomeFSet
     ''' </summary>
     Private Sub LoadQuery()
         Try
-            If dal Is Nothing Then dal = New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+            If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Dim intRow As Integer
             ' A 29 February as-at date maps to 28 February of the prior year.
             Dim dtLYDateYTD As Date = DateAdd(DateInterval.Year, -1, dtpAsAt.DateTime)
@@ -979,7 +979,7 @@ Public Class ucRptBudgetIncomeFSet
 
         Dim _dteCurrentYearBegan As Date = mSysVariables.dteCurrentYearBegan
 
-        If dal Is Nothing Then dal = New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+        If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
 
         FetchAccountClassDB()
 

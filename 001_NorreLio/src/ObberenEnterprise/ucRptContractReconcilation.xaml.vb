@@ -1,7 +1,7 @@
 Imports System.Windows.Controls
 Imports System.Windows
 Imports System.Windows.Interop
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise
@@ -13,14 +13,14 @@ Namespace NorreLio.PalladiumEnterprise
         Public IsRedo As Boolean = False
         Private parentForm As System.Windows.Forms.Form
         Public blnFlag As Boolean = True
-        Dim dal As Global.Obberen.DAL.DAL
+        Dim dal As Global.Palladium.DAL.DAL
         Public aReport As Ent_ContractReconcilationReport
         Dim myDataSet As New dsContractReconcilation
         Public IsLoading As Boolean = False
 
         Private Sub UserControl_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
             Try
-                dal = New Global.Obberen.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+                dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
 
                 Dim sourceObject As Object = PresentationSource.FromVisual(Me)
                 Dim source As HwndSource = TryCast(sourceObject, HwndSource)

@@ -3,10 +3,10 @@ Option Explicit On
 Imports DevExpress.Xpf.Editors
 Imports System.Data.SqlClient
 Imports DevExpress.XtraPrinting
-Imports Obberen.DAL
+Imports Palladium.DAL
 Imports DevExpress.Xpf.Grid
 Imports System.Windows
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise

@@ -3,14 +3,14 @@ Imports System.Data
 Imports System.Windows
 Imports DevExpress.Xpf.Editors
 Imports DevExpress.Xpf.Grid
-Imports Obberen.DAL
+Imports Palladium.DAL
 Imports System.Windows.Controls
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class ucSegmentedAccountNoBuilder
 
         Private parentForm As New Windows.Forms.Form
-        Private objDAL As Global.Obberen.DAL.DAL
+        Private objDAL As Global.Palladium.DAL.DAL
 
         ''' <summary>
         ''' Set True only by a successful OK. Cancel or closing the window leaves it False.
@@ -394,7 +394,7 @@ Public Class ucSegmentedAccountNoBuilder
             btnOk.IsEnabled = False
 
             ' The DAL must exist before LoadListDataDB and RefreshForm use it.
-            objDAL = New Global.Obberen.DAL.DAL(NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            objDAL = New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
             LoadListDataDB()
 
             AllCombinationOfSegmentNumber(1)

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports System.Windows.Interop
 Imports System.Windows.Controls
-Imports NorreLio.Obberen.Common
+Imports NorreLio.Palladium.Common
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Interaction logic for ucUsage.xaml

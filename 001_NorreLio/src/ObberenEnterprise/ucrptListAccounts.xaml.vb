@@ -1,8 +1,8 @@
 Imports C1.C1Excel
 Imports GrapeCity.ActiveReports.Export.Word.Section
 Imports GrapeCity.ActiveReports.SectionReportModel
-Imports Obberen.DAL
-Imports Obberen.Common
+Imports Palladium.DAL
+Imports Palladium.Common
 Imports NorreLio.PalladiumEnterprise.Common
 
 Namespace NorreLio.PalladiumEnterprise
@@ -15,7 +15,7 @@ Public Class ucRptListAccounts
     Public aReport As arListAccounts
     Dim myDataSet As New dsListAccounts
     Public IsRedo As Boolean = False
-    Dim dal As Global.Obberen.DAL.DAL
+    Dim dal As Global.Palladium.DAL.DAL
     Dim reportPageCount As Integer = 0
     Sub New()
         ' This call is required by the designer.
@@ -57,7 +57,7 @@ Public Class ucRptListAccounts
     Private Sub LoadQuery()
         Dim dt As DataTable
         ' The DAL is created once and reused on later loads.
-        If dal Is Nothing Then dal = New Global.Obberen.DAL.DAL(NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
         ' Call Procedure to create a new DataSet. 
         myDataSet = New dsListAccounts
         ' IsChecked is nullable. Value is only safe because the constructor checks rbCurrentYear.
@@ -138,7 +138,7 @@ Public Class ucRptListAccounts
             ucSegmentFilterCtrl.DataTableFilterData(myDataSet.Tables(0))
             If myDataSet.Tables(0).Rows.Count = 0 Then
                 ' The Catch below shows this in the error dialog, and no viewer is opened.
-                Throw New NorreLio.Obberen.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                Throw New NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
 
             ' Builds a separate export copy whose headers are trimmed per page. aReport below is a
@@ -147,7 +147,7 @@ Public Class ucRptListAccounts
             aReport = New arListAccounts()
 
             aReport.DsListAccounts1.Merge(myDataSet)
-            aReport.CoName.Value = NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName
+            aReport.CoName.Value = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
             aReport.Footer.Value = mSystemVariables.PL_ReportFooter
 
             ' On a redo no viewer is opened here; the caller reads aReport after this window
@@ -218,7 +218,7 @@ Public Class ucRptListAccounts
         reportPageCount = 0
         aReportExport = New arListAccounts
         aReportExport.DsListAccounts1.Merge(dataSet)
-        aReportExport.CoName.Value = NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName
+        aReportExport.CoName.Value = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
         aReportExport.Footer.Value = mSystemVariables.PL_ReportFooter
 
         Dim oTextBox As New GrapeCity.ActiveReports.SectionReportModel.TextBox

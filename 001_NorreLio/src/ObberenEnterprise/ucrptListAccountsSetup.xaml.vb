@@ -4,8 +4,8 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports GrapeCity.ActiveReports.SectionReportModel
 Imports NorreLio.Test
-Imports Obberen.Common
-Imports Obberen.DAL
+Imports Palladium.Common
+Imports Palladium.DAL
 Imports NorreLio.PalladiumEnterprise.Common
 
 Namespace NorreLio.PalladiumEnterprise
@@ -57,9 +57,9 @@ Public Class ucRptListAccountsSetup
     Private Sub MenuItemEmailPdf_OnClick(sender As System.Object, e As System.Windows.RoutedEventArgs)
         Dim strFileName As String = ""
         If blnChangeSubjectDocNum = True Then
-            strFileName = String.Format("{0} {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
+            strFileName = String.Format("{0} {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
         Else
-            strFileName = String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
+            strFileName = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
         End If
 
         ' The email handlers pass True with lstFilePaths and strSubject. The export handlers pass
@@ -70,9 +70,9 @@ Public Class ucRptListAccountsSetup
     Private Sub MenuItemEmailExcel_OnClick(sender As System.Object, e As System.Windows.RoutedEventArgs)
         Dim strFileName As String = ""
         If blnChangeSubjectDocNum = True Then
-            strFileName = String.Format("{0} {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
+            strFileName = String.Format("{0} {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
         Else
-            strFileName = String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
+            strFileName = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
         End If
 
         ' The Excel call takes an extra Boolean before the string arguments, so its argument order
@@ -84,9 +84,9 @@ Public Class ucRptListAccountsSetup
     Private Sub MenuItemEmailWord_OnClick(sender As System.Object, e As System.Windows.RoutedEventArgs)
         Dim strFileName As String = ""
         If blnChangeSubjectDocNum = True Then
-            strFileName = String.Format("{0} {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
+            strFileName = String.Format("{0} {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
         Else
-            strFileName = String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
+            strFileName = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
         End If
 
         clExportReports.arSectionExportToWord(strFileName, vvReport.Document, True, lstFilePaths, strSubject, "", False, clExportReports.EnumPasswordType.None)
@@ -96,9 +96,9 @@ Public Class ucRptListAccountsSetup
     Private Sub MenuItemExportPdf_OnClick(sender As System.Object, e As System.Windows.RoutedEventArgs)
         Dim strFileName As String = ""
         If blnChangeSubjectDocNum = True Then
-            strFileName = String.Format("{0} {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
+            strFileName = String.Format("{0} {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
         Else
-            strFileName = String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
+            strFileName = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
         End If
 
         clExportReports.arSectionExportToPDF(strFileName, vvReport.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
@@ -108,9 +108,9 @@ Public Class ucRptListAccountsSetup
     Private Sub MenuItemExportExcel_OnClick(sender As System.Object, e As System.Windows.RoutedEventArgs)
         Dim strFileName As String = ""
         If blnChangeSubjectDocNum = True Then
-            strFileName = String.Format("{0} {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
+            strFileName = String.Format("{0} {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
         Else
-            strFileName = String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
+            strFileName = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
         End If
 
         clExportReports.arSectionExportToExcel(strFileName, vvReport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -120,9 +120,9 @@ Public Class ucRptListAccountsSetup
     Private Sub MenuItemExportWord_OnClick(sender As System.Object, e As System.Windows.RoutedEventArgs)
         Dim strFileName As String = ""
         If blnChangeSubjectDocNum = True Then
-            strFileName = String.Format("{0} {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
+            strFileName = String.Format("{0} {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, strDocNumber)
         Else
-            strFileName = String.Format("{0} - {1}", NorreLio.Obberen.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
+            strFileName = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, "")
         End If
 
         clExportReports.arSectionExportToWord(strFileName, vvReport.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)

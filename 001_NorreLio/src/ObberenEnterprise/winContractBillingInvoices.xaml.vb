@@ -2,15 +2,15 @@ Imports System.Collections.ObjectModel
 Imports System.Linq.Expressions
 Imports System.Windows
 Imports System.Windows.Documents
-Imports Obberen.BusinessService
-Imports Obberen.DAL
-Imports Obberen.DataAccess.Repository
-Imports Obberen.Entities
-Imports Obberen.ViewModels
+Imports Palladium.BusinessService
+Imports Palladium.DAL
+Imports Palladium.DataAccess.Repository
+Imports Palladium.Entities
+Imports Palladium.ViewModels
 Imports PalModals
 Imports NorreLio.PalladiumEnterprise.PalMailKit
 Imports NorreLio.PalladiumEnterprise.PalOpenPop
-Imports Obberen.Entities.Reports
+Imports Palladium.Entities.Reports
 
 
 Namespace NorreLio.PalladiumEnterprise
@@ -195,7 +195,7 @@ Partial Public Class winContractBillingInvoices
 
     '/*Start | 14 Nov 2023 | Convert the Sales entity value to Doc grid values using 
     ' this function in the Cell editor Selection changed event.*/
-    Private Sub FromEntityToGrid(salesEntity As Global.Obberen.Entities.SalesEntity)
+    Private Sub FromEntityToGrid(salesEntity As Global.Palladium.Entities.SalesEntity)
         ' Only the focused row is written, so the caller must move focus to the target row first.
         Dim intFocusedRowHandle = tableView1.FocusedRowHandle
         dgDocItems.SetCellValue(intFocusedRowHandle, dgDocItems.Columns("strTaxCodes"), salesEntity.TaxCode)
@@ -211,7 +211,7 @@ Partial Public Class winContractBillingInvoices
 
     '/*Start | 14 Nov 2023 | Convert the Sales Entity value to sales Grid using this function 
     'in the remove tax event.*/
-    Private Sub FromEntityToFlxGrid(lstSalesEntity As ObservableCollection(Of Global.Obberen.Entities.SalesEntity))
+    Private Sub FromEntityToFlxGrid(lstSalesEntity As ObservableCollection(Of Global.Palladium.Entities.SalesEntity))
         Dim lstAccounting = CType(dgDocItems.ItemsSource, ObservableCollection(Of TestObject))
         If lstAccounting IsNot Nothing Then
             ' Count - 1 makes the loop run zero times when the collection is empty.

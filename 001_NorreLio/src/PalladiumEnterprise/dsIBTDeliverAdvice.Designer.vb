@@ -320,117 +320,61 @@ Partial Public Class dsIBTDeliverAdvice
     Partial Public Class tblCustomersDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblCustomersRow)
         
-        Private columnstrCustName As Global.System.Data.DataColumn
         
-        Private columnstrStreet1 As Global.System.Data.DataColumn
         
-        Private columnstrStreet2 As Global.System.Data.DataColumn
         
-        Private columnstrCity As Global.System.Data.DataColumn
         
-        Private columnstrProvince As Global.System.Data.DataColumn
         
-        Private columnstrPostal As Global.System.Data.DataColumn
         
-        Private columnstrPhone As Global.System.Data.DataColumn
         
-        Private columnstrCellPhone As Global.System.Data.DataColumn
         
-        Private columnstrFax As Global.System.Data.DataColumn
         
-        Private columnstrEmail As Global.System.Data.DataColumn
         
-        Private columnstrVAT As Global.System.Data.DataColumn
         
-        Private columnstrCK As Global.System.Data.DataColumn
         
-        Private columndecBalDue As Global.System.Data.DataColumn
         
-        Private columndecYTDPurch As Global.System.Data.DataColumn
         
-        Private columndecOpenOrders As Global.System.Data.DataColumn
         
-        Private columnintDelMethod As Global.System.Data.DataColumn
         
-        Private columnbitCreditCtrl As Global.System.Data.DataColumn
         
-        Private columndecCreditLimit As Global.System.Data.DataColumn
         
-        Private columnbitCreditHold As Global.System.Data.DataColumn
         
-        Private columnbitInactive As Global.System.Data.DataColumn
         
-        Private columndteUpdated As Global.System.Data.DataColumn
         
-        Private columnstrContact As Global.System.Data.DataColumn
         
-        Private columnstrField1 As Global.System.Data.DataColumn
         
-        Private columnstrField2 As Global.System.Data.DataColumn
         
-        Private columnstrField3 As Global.System.Data.DataColumn
         
-        Private columnstrField4 As Global.System.Data.DataColumn
         
-        Private columnstrField5 As Global.System.Data.DataColumn
         
-        Private columnstrField6 As Global.System.Data.DataColumn
         
-        Private columnstrTaxCode As Global.System.Data.DataColumn
         
-        Private columndteSince As Global.System.Data.DataColumn
         
-        Private columnstrNotes As Global.System.Data.DataColumn
         
-        Private columnstrPricelist As Global.System.Data.DataColumn
         
-        Private columnuID As Global.System.Data.DataColumn
         
-        Private columndecIntRate As Global.System.Data.DataColumn
         
-        Private columnstrCustDesc As Global.System.Data.DataColumn
         
-        Private columnstrCountry As Global.System.Data.DataColumn
         
-        Private columnstrTerm As Global.System.Data.DataColumn
         
-        Private columnintDept As Global.System.Data.DataColumn
         
-        Private columnstrCurrency As Global.System.Data.DataColumn
         
-        Private columndecBalDueF As Global.System.Data.DataColumn
         
-        Private columndecYTDPurchF As Global.System.Data.DataColumn
         
-        Private columndecOpenOrdersF As Global.System.Data.DataColumn
         
-        Private columnstrField7 As Global.System.Data.DataColumn
         
-        Private columnstrField8 As Global.System.Data.DataColumn
         
-        Private columnstrField9 As Global.System.Data.DataColumn
         
-        Private columnstrField10 As Global.System.Data.DataColumn
         
-        Private columnstrField11 As Global.System.Data.DataColumn
         
-        Private columnstrField12 As Global.System.Data.DataColumn
         
-        Private columnstrEmailInv As Global.System.Data.DataColumn
         
-        Private columnstrEmailStat As Global.System.Data.DataColumn
         
-        Private columnstrCustCategory As Global.System.Data.DataColumn
         
-        Private columnstrCountryCode As Global.System.Data.DataColumn
         
-        Private columnstrTenderType As Global.System.Data.DataColumn
         
-        Private columndecTradeDiscPerc As Global.System.Data.DataColumn
         
-        Private columnstrWebsite As Global.System.Data.DataColumn
         
-        Private columnstrEmailOso As Global.System.Data.DataColumn
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _

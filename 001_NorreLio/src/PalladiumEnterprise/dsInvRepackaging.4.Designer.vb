@@ -319,15 +319,10 @@ Partial Public Class dsInvRepackaging
     Partial Public Class tblInvRepackDocDTBinDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblInvRepackDocDTBinRow)
         
-        Private columnstrRepackDocID As Global.System.Data.DataColumn
         
-        Private columnintLineNo As Global.System.Data.DataColumn
         
-        Private columnlngBinId As Global.System.Data.DataColumn
         
-        Private columnstrBinCode As Global.System.Data.DataColumn
         
-        Private columndecQty As Global.System.Data.DataColumn
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _

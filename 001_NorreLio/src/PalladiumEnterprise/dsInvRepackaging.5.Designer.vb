@@ -5,7 +5,6 @@ Partial Public Class dsInvRepackaging
     Partial Public Class tblInvRepackDocDTRow
         Inherits Global.System.Data.DataRow
         
-        Private tabletblInvRepackDocDT As tblInvRepackDocDTDataTable
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _

@@ -8,27 +8,16 @@ Partial Public Class dsPurchInv
     Partial Public Class tblInvoiceDocPDTAddCostsDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblInvoiceDocPDTAddCostsRow)
         
-        Private columnstrInvPDocID As Global.System.Data.DataColumn
         
-        Private columnintLineNo As Global.System.Data.DataColumn
         
-        Private columndecStockQty As Global.System.Data.DataColumn
         
-        Private columndecTotUnitCost As Global.System.Data.DataColumn
         
-        Private columndecAddCost As Global.System.Data.DataColumn
         
-        Private columndecTotLandedUnitCost As Global.System.Data.DataColumn
         
-        Private columnstrComment As Global.System.Data.DataColumn
         
-        Private columnstrUserName As Global.System.Data.DataColumn
         
-        Private columndteSystemDate As Global.System.Data.DataColumn
         
-        Private columndteJournalDate As Global.System.Data.DataColumn
         
-        Private columnlngID As Global.System.Data.DataColumn
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _

@@ -31,9 +31,6 @@ Partial Public Class frmBrowserAP
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents fgContacts As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents tpItemPricing As System.Windows.Forms.TabPage
-    Friend WithEvents fgItemPricing As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents cboShowOrders As System.Windows.Forms.ComboBox
 
     ''' <summary>

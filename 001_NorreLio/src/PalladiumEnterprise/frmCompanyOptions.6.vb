@@ -10,7 +10,6 @@ Partial Public Class frmCompanyOptions
 
     Private dal As Global.Palladium.DAL.DAL
 
-    Friend WithEvents flxNamingConventions As C1.Win.C1FlexGrid.C1FlexGrid
 
 #Region "AR Documents Options"
 

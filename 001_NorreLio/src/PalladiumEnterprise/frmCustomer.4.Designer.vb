@@ -4,13 +4,6 @@ Partial Class frmCustomer
 
     Friend WithEvents txtCustNumber As TextBox
     Friend WithEvents Label1 As Label
-    Friend WithEvents txtStreet1 As TextBox
-    Friend WithEvents txtStreet2 As TextBox
-    Friend WithEvents txtCity As TextBox
-    Friend WithEvents TextBox6 As TextBox
-    Friend WithEvents txtPhone As TextBox
-    Friend WithEvents txtFax As TextBox
-    Friend WithEvents txtEmail As TextBox
     Friend WithEvents TextBox10 As TextBox
     Friend WithEvents Label2 As Label
     Friend WithEvents Label3 As Label

@@ -3,7 +3,6 @@ Partial Class frmCustomer
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
-    Friend WithEvents txtNotes As System.Windows.Forms.TextBox
     Friend WithEvents lblLastUpdated As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
@@ -30,7 +29,6 @@ Partial Class frmCustomer
     Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
-    Friend WithEvents lvwLocations As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader

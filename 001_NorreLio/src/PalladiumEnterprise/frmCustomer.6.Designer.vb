@@ -2,7 +2,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Class frmCustomer
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cboSalesPerson As System.Windows.Forms.ComboBox
     Friend WithEvents Label28 As System.Windows.Forms.Label
     Friend WithEvents txtCustomerName As System.Windows.Forms.TextBox
     Friend WithEvents Label29 As System.Windows.Forms.Label

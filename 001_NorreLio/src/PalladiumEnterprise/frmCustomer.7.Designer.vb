@@ -26,8 +26,6 @@ Partial Class frmCustomer
     Friend WithEvents cmdCategory As System.Windows.Forms.Button
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents cboCountry As System.Windows.Forms.ComboBox
-    Friend WithEvents txtCell As System.Windows.Forms.TextBox
     Friend WithEvents gbxTenderType As System.Windows.Forms.GroupBox
     Friend WithEvents cboTenderTypes As System.Windows.Forms.ComboBox
     Friend WithEvents infoProvider As System.Windows.Forms.ErrorProvider
@@ -42,7 +40,6 @@ Partial Class frmCustomer
     Friend WithEvents lblDepartmentReq As System.Windows.Forms.Label
     Friend WithEvents lblTermReq As System.Windows.Forms.Label
     Friend WithEvents tpgContacts As System.Windows.Forms.TabPage
-    Friend WithEvents lvwContacts As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader17 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader18 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader19 As System.Windows.Forms.ColumnHeader
@@ -52,7 +49,6 @@ Partial Class frmCustomer
     Friend WithEvents ColumnHeader23 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnContactAdd As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnContactEdit As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
     Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox

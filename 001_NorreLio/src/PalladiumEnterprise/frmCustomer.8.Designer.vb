@@ -55,7 +55,6 @@ Partial Class frmCustomer
     Friend WithEvents Label32 As System.Windows.Forms.Label
     Friend WithEvents txtWebsite As System.Windows.Forms.TextBox
     Friend WithEvents cmdProvince As System.Windows.Forms.Button
-    Friend WithEvents cboProvince As System.Windows.Forms.ComboBox
     Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
     Friend WithEvents txtRSTSync As System.Windows.Forms.TextBox
     Friend WithEvents Label33 As System.Windows.Forms.Label

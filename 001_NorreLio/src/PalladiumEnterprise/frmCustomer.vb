@@ -31,7 +31,6 @@ Partial Public Class frmCustomer
     Friend WithEvents ColumnHeader28 As System.Windows.Forms.ColumnHeader
     Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
     Friend WithEvents lblDeliveryMethodReq As System.Windows.Forms.Label
-    Friend WithEvents cboDeliveryMethod As System.Windows.Forms.ComboBox
     Friend WithEvents tpgPrices As System.Windows.Forms.TabPage
     Friend WithEvents flxItemCustomers As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents tbarCustomerPrice As System.Windows.Forms.ToolStrip
@@ -55,9 +54,7 @@ Partial Public Class frmCustomer
     Friend WithEvents btnLinkedIn As Button
     Friend WithEvents btnFacebook As Button
     Friend WithEvents Label50 As Label
-    Friend WithEvents txtLinkedIn As TextBox
     Friend WithEvents Label51 As Label
-    Friend WithEvents txtFacebook As TextBox
     Friend WithEvents chkField16 As CheckBox
     Friend WithEvents chkField15 As CheckBox
     Friend WithEvents chkField14 As CheckBox
@@ -91,7 +88,6 @@ Partial Public Class frmCustomer
     Friend WithEvents dtpDelFromTue As DateTimePicker
     Friend WithEvents dtpDelFromMon As DateTimePicker
     Friend WithEvents chkDelSat As CheckBox
-    Friend WithEvents chkCustomImage As CheckBox
     Friend WithEvents GroupBox13 As GroupBox
     Friend WithEvents txtDocPassword As TextBox
     Friend WithEvents GroupBox14 As GroupBox
@@ -108,7 +104,6 @@ Partial Public Class frmCustomer
     ''' This field holds a plain String. It is Nothing until assigned, so comparisons against it
     ''' must allow for Nothing.
     ''' </summary>
-    Private strCustNameInDB As String
 
     ''' <summary>
     ''' A class-level Dim is Private. The dictionary is Nothing until it is created. Its keys use
@@ -121,9 +116,7 @@ Partial Public Class frmCustomer
     ''' <summary>
     ''' The segment counts are Integers and start at 0 until they are set.
     ''' </summary>
-    Private intCustNameSeg1Count As Integer
 
-    Private intCustNameSeg2Count As Integer
 
     ''' <summary>
     ''' The list is Nothing until it is created. Calling a member on it before then throws a

@@ -6,20 +6,13 @@ Partial Class frmDepositSlips
     Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents txtComment As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents dtpDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txtDesc1 As System.Windows.Forms.TextBox
-    Friend WithEvents cmdFind1 As System.Windows.Forms.Button
-    Friend WithEvents txtAcct1 As System.Windows.Forms.TextBox
     Friend WithEvents bmnuPrintMain As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents bmnuPrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
@@ -27,7 +20,6 @@ Partial Class frmDepositSlips
     Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuFileOpen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuFileRecord As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuFilePrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuFilePreview As System.Windows.Forms.ToolStripMenuItem
@@ -37,22 +29,16 @@ Partial Class frmDepositSlips
     Friend WithEvents mnuNavHome As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents nudToDeposit As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents nudSlipTotal As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents tabMain As System.Windows.Forms.TabControl
     Friend WithEvents tpgFrom As System.Windows.Forms.TabPage
     Friend WithEvents tpgDeposit As System.Windows.Forms.TabPage
-    Friend WithEvents flxAccounts As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents lblChks As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents flxCheques As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxCash As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents nudChequeTotal As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label5 As System.Windows.Forms.Label
 
 End Class

@@ -9,12 +9,10 @@ Partial Public Class frmDepositSlips
 
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents nudCashTotal As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents btnUserEntered As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnAdjust As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuEditAdjust As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnJournal As System.Windows.Forms.ToolStripButton
@@ -35,14 +33,8 @@ Partial Public Class frmDepositSlips
     Friend WithEvents tsmSubmit As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tssSubmit As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents lblCashSales As System.Windows.Forms.Label
-    Friend WithEvents nudCashSales As System.Windows.Forms.NumericUpDown
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnFiles As System.Windows.Forms.ToolStripButton
-    Friend WithEvents cmdExchange As System.Windows.Forms.Button
-    Friend WithEvents lblExchange As System.Windows.Forms.Label
-    Friend WithEvents nudExchange As System.Windows.Forms.NumericUpDown
 
-    Dim blnAcctDialogUsed As Boolean
     Dim blnPosted As Boolean = False
     Dim lngJournalID As Long = 0    'Journal ID
     Dim lngNextDPNumber As Long     'Next deposit slip number

@@ -5,8 +5,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmInvAssembly
     Inherits System.Windows.Forms.Form
 
-    Private listComponentInvBinExt As List(Of Palladium.DAL.InvBinExt)
-    Private listInvBinExtComponentRowId As List(Of Palladium.DAL.InvBinExt)
     Friend WithEvents flxComponent As C1.Win.C1FlexGrid.C1FlexGrid
 
 #Region " Check Availability "

@@ -55,7 +55,6 @@ Partial Public Class frmInvAssembly
     Friend WithEvents btnFiles As ToolStripButton
     Friend WithEvents lblWHInfoAC As Label
     Friend WithEvents lblWHInfoAI As Label
-    Friend WithEvents flxComponent As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents flxAssembly As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents btnReverse As ToolStripButton
     Friend WithEvents tssReverse As ToolStripSeparator

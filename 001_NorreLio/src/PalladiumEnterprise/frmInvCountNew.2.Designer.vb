@@ -2,53 +2,37 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Class frmInvCountNew
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents pnlTop As System.Windows.Forms.Panel
-    Friend WithEvents cboLocation As System.Windows.Forms.ComboBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txtComment As System.Windows.Forms.TextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents dtpBuildDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents flxAdjustment As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
-    Friend WithEvents optVariance As System.Windows.Forms.RadioButton
-    Friend WithEvents optActual As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents chkInactive As System.Windows.Forms.CheckBox
     Friend WithEvents bmnuPrintMain As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents bmnuPrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cboCategory As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btnJournal As System.Windows.Forms.ToolStripButton
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents lblDepartment As System.Windows.Forms.Label
-    Friend WithEvents cboDepartment As System.Windows.Forms.ComboBox
     Friend WithEvents stsCompany As System.Windows.Forms.StatusStrip
     Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents tslCoName As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents chkQtyGreaterZero As System.Windows.Forms.CheckBox
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnExport As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnImport As System.Windows.Forms.ToolStripButton
     Friend WithEvents flxImportAdj As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxImportSN As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents ofdExcel As System.Windows.Forms.OpenFileDialog
     Friend WithEvents tsExport As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblTotalValue As System.Windows.Forms.Label
-    Friend WithEvents nudTotalValue As System.Windows.Forms.NumericUpDown
     Friend WithEvents gbxItemsNotImport As System.Windows.Forms.GroupBox
     Friend WithEvents optSetQtyZero As System.Windows.Forms.RadioButton
     Friend WithEvents optLeaveOnHandQty As System.Windows.Forms.RadioButton
-    Friend WithEvents btnPromtekImport As System.Windows.Forms.ToolStripButton
     Friend WithEvents ofdPromtekFile As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents cboBin As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents btnMobileStockCount As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton

@@ -10,7 +10,6 @@ Partial Public Class frmInvItem
 
     Friend WithEvents nudBOMQty As System.Windows.Forms.NumericUpDown
     Friend WithEvents lstExempt As System.Windows.Forms.ListBox
-    Friend WithEvents flxInvHist As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents flxBOM As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents cboWorkCentreSelected As System.Windows.Forms.ComboBox
     Friend WithEvents cboWorkCentre As ComboBox

@@ -15,7 +15,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureJobClose
     Inherits System.Windows.Forms.Form
 
-    Private xmlDataDoc As XmlDataDocument
 
 
     Private Sub OpenBinPicker(ByVal row As Integer)

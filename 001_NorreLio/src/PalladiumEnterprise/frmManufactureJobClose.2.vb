@@ -11,11 +11,6 @@ Partial Public Class frmManufactureJobClose
 
 
 #Region "Declarations"
-    Private dal As Global.Palladium.DAL.DAL
-    Private blnAutoProjects As Boolean
-    Private blnSerialTypes As Boolean
-    Dim blnRecordInProgress As Boolean
-    Private _lastKeys As Keys
 
 #End Region
 

@@ -5,14 +5,9 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureJobClose
     Inherits System.Windows.Forms.Form
 
-    Private oSerialNumbers As clSerialNumbers
-    Private strReference As String
-    Private listInvBinExt As List(Of Global.Palladium.DAL.InvBinExt)
-    Private listInvBinExtTemp As List(Of Global.Palladium.DAL.InvBinExt)
     ''' <summary>
     ''' Bin allocations tagged with the grid row they belong to, by RowId.
     ''' </summary>
-    Private listInvBinExtRowId As List(Of Global.Palladium.DAL.InvBinExt)
 
     Friend Function FlxAfterEditBOM(Col As Integer, Row As Integer, Optional blnSerialLot As Boolean = False) As Boolean
         Dim RowIndex As Integer = Row

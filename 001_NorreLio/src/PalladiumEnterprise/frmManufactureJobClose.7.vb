@@ -2,7 +2,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureJobClose
     Inherits System.Windows.Forms.Form
 
-    Private intRowId                        As Integer
 
     Private Sub LoadJob(ByVal strJobNumber As String)
 

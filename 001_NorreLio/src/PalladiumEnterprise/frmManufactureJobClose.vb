@@ -4,58 +4,8 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureJobClose
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents tlp2 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents lblEUC_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblEUC_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblEUC_THEO As System.Windows.Forms.Label
-    Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents lblTOT_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblTOT_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblTOT_THEO As System.Windows.Forms.Label
-    Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents lblOVER_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblMACH_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblLAB_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblMAT_VAR As System.Windows.Forms.Label
-    Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents lblMAT_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblLAB_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblOVER_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblMACH_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblOVER_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblMACH_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblLAB_ACT As System.Windows.Forms.Label
-    Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents lblMAT_ACT As System.Windows.Forms.Label
-    Friend WithEvents Label15 As System.Windows.Forms.Label
-    Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents nudWIPTotal As System.Windows.Forms.NumericUpDown
-    Friend WithEvents lblWIPTotal As System.Windows.Forms.Label
-    Friend WithEvents nudManTotal As System.Windows.Forms.NumericUpDown
-    Friend WithEvents lblManTotal As System.Windows.Forms.Label
-    Friend WithEvents nudVarTotal As System.Windows.Forms.NumericUpDown
-    Friend WithEvents lblVarTotal As System.Windows.Forms.Label
-    Friend WithEvents btnImport As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ofdXML As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents btnLabels As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnSeperator22 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuManufacturing As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuProjects As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnProject As System.Windows.Forms.ToolStripButton
 
-    Dim lngJournalID As Long
 
-    Dim strTempGuid As String
-    Dim dtePickerStartDate As Date
-    Dim dtePickerEndDate As Date
 
     Private Sub frmManufactureJobClose_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Try

@@ -17,7 +17,6 @@ Partial Class frmManufactureJobs
   Friend WithEvents bmnuPrint As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
-  Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
   Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
   Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
@@ -47,7 +46,6 @@ Partial Class frmManufactureJobs
   Friend WithEvents dtpDocDate As System.Windows.Forms.DateTimePicker
   Friend WithEvents Label3 As System.Windows.Forms.Label
   Friend WithEvents Label5 As System.Windows.Forms.Label
-  Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
   Friend WithEvents txtReference As System.Windows.Forms.TextBox
   Friend WithEvents lblRef As System.Windows.Forms.Label
   Friend WithEvents tpgBOM As System.Windows.Forms.TabPage

@@ -33,30 +33,11 @@ Partial Class frmManufactureJobs
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents tlp2 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents lblEUC_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblEUC_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblEUC_THEO As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents lblTOT_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblTOT_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblTOT_THEO As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents cboWorkCentreSummary As System.Windows.Forms.ComboBox
-    Friend WithEvents lblOVER_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblMACH_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblLAB_VAR As System.Windows.Forms.Label
-    Friend WithEvents lblMAT_VAR As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents lblMAT_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblLAB_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblOVER_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblMACH_THEO As System.Windows.Forms.Label
-    Friend WithEvents lblOVER_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblMACH_ACT As System.Windows.Forms.Label
-    Friend WithEvents lblLAB_ACT As System.Windows.Forms.Label
     Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents lblMAT_ACT As System.Windows.Forms.Label
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label

@@ -2,7 +2,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Class frmManufacturePostWIP
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cboWorkCentre As System.Windows.Forms.ComboBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
@@ -17,11 +16,9 @@ Partial Class frmManufacturePostWIP
     Friend WithEvents bmnuPrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents stsCompany As System.Windows.Forms.StatusStrip
-    Friend WithEvents tslCoName As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents mnuNavHome As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
@@ -35,19 +32,11 @@ Partial Class frmManufacturePostWIP
     Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuFileOpen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mnuFileRecord As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents txtJobNumber As System.Windows.Forms.TextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents cmdFindJob As System.Windows.Forms.Button
-    Friend WithEvents tcJobComp As System.Windows.Forms.TabControl
-    Friend WithEvents tpgInventory As System.Windows.Forms.TabPage
-    Friend WithEvents flxInventory As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents tpgLabour As System.Windows.Forms.TabPage
-    Friend WithEvents flxLabour As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents tpgMachinery As System.Windows.Forms.TabPage
     Friend WithEvents tpgOverheads As System.Windows.Forms.TabPage
     Friend WithEvents tsInventory As System.Windows.Forms.ToolStrip
     Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton

@@ -40,7 +40,6 @@ Partial Class frmPaymentApprovals
     Friend WithEvents pnlHeader As System.Windows.Forms.Panel
     Friend WithEvents txtVendName As System.Windows.Forms.TextBox
     Friend WithEvents cmdVendLookup As System.Windows.Forms.Button
-    Friend WithEvents txtVendNumber As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents lblVend As System.Windows.Forms.Label
     Friend WithEvents pnlFooter As System.Windows.Forms.Panel

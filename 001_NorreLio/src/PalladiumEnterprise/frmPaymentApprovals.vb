@@ -34,19 +34,13 @@ Partial Public Class frmPaymentApprovals
     Friend WithEvents mnuEditAdjust As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnDelete As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cboWTTaxCodeHidden As System.Windows.Forms.ComboBox
-    Friend WithEvents cboWTTaxCode As System.Windows.Forms.ComboBox
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents nudWithholdTax As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudWithholdTaxAmt As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents nudTotal As System.Windows.Forms.NumericUpDown
     Friend WithEvents nudPrePayment As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents lblTotalAmt As System.Windows.Forms.Label
-    Friend WithEvents nudPayment As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents btnFiles As System.Windows.Forms.ToolStripButton
     Friend WithEvents txtComment As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
 
@@ -79,7 +73,6 @@ Partial Public Class frmPaymentApprovals
     ''' This field is Nothing until it is assigned, so any member used before then must guard
     ''' against that.
     ''' </summary>
-    Private oTaxCodes As NorreLio.Palladium.Common.Tax.clTaxCodes
 
     ''' <summary>
     ''' This field starts as String.Empty rather than Nothing, unlike strVendCurrencyCode.

@@ -7,18 +7,13 @@ Partial Class frmPayments
   Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
   Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
   Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
-  Friend WithEvents btnReverse As System.Windows.Forms.ToolStripButton
-  Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
   Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
   Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
-  Friend WithEvents flxPayments As C1.Win.C1FlexGrid.C1FlexGrid
   Friend WithEvents Panel1 As System.Windows.Forms.Panel
   Friend WithEvents lblVend As System.Windows.Forms.Label
   Friend WithEvents cmdFind1 As System.Windows.Forms.Button
   Friend WithEvents txtDesc1 As System.Windows.Forms.TextBox
-  Friend WithEvents txtAcct1 As System.Windows.Forms.TextBox
   Friend WithEvents Label2 As System.Windows.Forms.Label
-  Friend WithEvents dtpDocDate As System.Windows.Forms.DateTimePicker
   Friend WithEvents Panel2 As System.Windows.Forms.Panel
   Friend WithEvents txtComment As System.Windows.Forms.TextBox
   Friend WithEvents Label4 As System.Windows.Forms.Label
@@ -32,7 +27,6 @@ Partial Class frmPayments
   Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents mnuFileOpen As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-  Friend WithEvents mnuFileRecord As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
   Friend WithEvents mnuFilePrint As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents mnuFilePreview As System.Windows.Forms.ToolStripMenuItem
@@ -49,9 +43,7 @@ Partial Class frmPayments
   Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents bmnuEmail As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-  Friend WithEvents nudPayment As System.Windows.Forms.NumericUpDown
   Friend WithEvents Label9 As System.Windows.Forms.Label
-  Friend WithEvents mnuEditReverse As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents Label3 As System.Windows.Forms.Label
 End Class
 End Namespace

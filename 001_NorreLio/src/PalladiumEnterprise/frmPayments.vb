@@ -8,8 +8,6 @@ Partial Public Class frmPayments
 
    Inherits System.Windows.Forms.Form
 
-   Dim strVendCurrencyCode As String
-   Dim strBankCurrencyCode As String
    Dim decVendExchange As String = 1D
    Dim decLocalAmount As String = 0D
    Dim blnPosted As Boolean = False
@@ -29,8 +27,6 @@ Partial Public Class frmPayments
    Friend intCBAccount As String
    Friend strCBAcctDesc As String
    Friend blnOpenViaCashBook As Boolean = False
-   Dim dtePickerStartDate As Date
-   Dim dtePickerEndDate As Date
    Dim blnPrePaymentChanged As Boolean = False
    Dim blnFromRecord As Boolean = False
    Dim blnForchPmtApprovalConvert As Boolean = False
@@ -85,20 +81,16 @@ Partial Public Class frmPayments
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents cmdVendLookup As System.Windows.Forms.Button
-    Friend WithEvents txtVendNumber As System.Windows.Forms.TextBox
     Friend WithEvents btnUserEntered As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnJournal As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuReport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportJournalEntry As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportUserEntered As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents nudTotal As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudPrePayment As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents lblTotalAmt As System.Windows.Forms.Label
     Friend WithEvents lblDiscAmt As System.Windows.Forms.Label
     Friend WithEvents lblPayAmt As System.Windows.Forms.Label
     Friend WithEvents lblPayUnmatch As System.Windows.Forms.Label
-    Friend WithEvents nudPayUnmatched As System.Windows.Forms.NumericUpDown
     Friend WithEvents cmdAutoAll As System.Windows.Forms.Button
     Friend WithEvents txtVendName As System.Windows.Forms.TextBox
     Friend WithEvents cmdExchange As System.Windows.Forms.Button
@@ -108,7 +100,6 @@ Partial Public Class frmPayments
     ''' separate controls, matching the separate supplier and bank currency codes held in
     ''' strVendCurrencyCode and strBankCurrencyCode.
     ''' </summary>
-    Friend WithEvents nudExchange As System.Windows.Forms.NumericUpDown
     Friend WithEvents stsCompany As System.Windows.Forms.StatusStrip
     Friend WithEvents tslStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents tslCoName As System.Windows.Forms.ToolStripStatusLabel
@@ -117,15 +108,11 @@ Partial Public Class frmPayments
     Friend WithEvents btnConvert As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuConvert As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnAdjust As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuEditAdjust As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents nudWithholdTaxAmt As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents nudWithholdTax As System.Windows.Forms.NumericUpDown
     Friend WithEvents cboWTTaxCodeHidden As System.Windows.Forms.ComboBox
     Friend WithEvents cboWTTaxCode As System.Windows.Forms.ComboBox
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents nudPayAmt As System.Windows.Forms.NumericUpDown
     Friend WithEvents cmdAuto As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents cmdBankExchange As System.Windows.Forms.Button
@@ -133,13 +120,11 @@ Partial Public Class frmPayments
     Friend WithEvents lblBankExchange As System.Windows.Forms.Label
     Friend WithEvents lblLocalAmount As System.Windows.Forms.Label
     Friend WithEvents nudBankAmount As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudDiscMatched As System.Windows.Forms.NumericUpDown
     Friend WithEvents btnFiles As System.Windows.Forms.ToolStripButton
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents cmdChangeWT As System.Windows.Forms.Button
     Friend WithEvents cmdEnquiries As System.Windows.Forms.Button
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txtSourceDoc As System.Windows.Forms.TextBox
     ''' <summary>
     ''' Supplies the ComponentOne rich tooltips for controls on this form.
     ''' </summary>

@@ -4,13 +4,11 @@ Partial Class frmPurchases
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnConvert As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnAdjust As System.Windows.Forms.ToolStripButton
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents lblVend As System.Windows.Forms.Label
     Friend WithEvents lblReqDate As System.Windows.Forms.Label
     Friend WithEvents dtpReqDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents dtpDocDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox

@@ -8,7 +8,6 @@ Partial Class frmPurchases
     Friend WithEvents bmnuPreview As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents bmnuEmail As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnSeperator22 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnRecord As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuAdditionalCosts As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuFileFormsSetup As System.Windows.Forms.ToolStripMenuItem
@@ -19,7 +18,6 @@ Partial Class frmPurchases
     Friend WithEvents mnuNavNextNumber As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuNavHome As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents txtVendNumber As System.Windows.Forms.TextBox
     Friend WithEvents cmdVendLookup As System.Windows.Forms.Button
     Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuEditChangeReferenceNotes As System.Windows.Forms.ToolStripMenuItem

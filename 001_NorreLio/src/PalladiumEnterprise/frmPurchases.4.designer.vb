@@ -4,7 +4,6 @@ Partial Friend Class frmPurchases
 
     Friend WithEvents cmdExchange As System.Windows.Forms.Button
     Friend WithEvents lblExchange As System.Windows.Forms.Label
-    Friend WithEvents nudExchange As System.Windows.Forms.NumericUpDown
     Friend WithEvents btnOptional As System.Windows.Forms.ToolStripButton
     Friend WithEvents mnuOptional As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnConvertGRV As System.Windows.Forms.ToolStripButton
@@ -26,7 +25,6 @@ Partial Friend Class frmPurchases
     Friend WithEvents tlpTotals As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents nudDiscountPerc As System.Windows.Forms.NumericUpDown
     Friend WithEvents lblTotalAmt As Label
-    Friend WithEvents nudTotal As NumericUpDown
     Friend WithEvents Label7 As Label
     Friend WithEvents nudDiscount As NumericUpDown
     Friend WithEvents Label4 As Label

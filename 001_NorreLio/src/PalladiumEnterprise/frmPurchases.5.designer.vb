@@ -33,7 +33,6 @@ Partial Class frmPurchases
     Friend WithEvents btnViewImages As System.Windows.Forms.Button
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tpgItems As System.Windows.Forms.TabPage
-    Friend WithEvents flxPurchases As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents tpgOptions As System.Windows.Forms.TabPage
     Friend WithEvents cboField12 As System.Windows.Forms.ComboBox
     Friend WithEvents cboField11 As System.Windows.Forms.ComboBox

@@ -16,7 +16,6 @@ Partial Class frmPurchases
     Friend WithEvents flxBudget As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents lblMessage As Label
     Friend WithEvents tpgApprover As System.Windows.Forms.TabPage
-    Friend WithEvents flxApprovers As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents tooltipForApproverData As C1.Win.C1SuperTooltip.C1SuperTooltip
     Friend WithEvents btnPayments As System.Windows.Forms.ToolStripButton
 

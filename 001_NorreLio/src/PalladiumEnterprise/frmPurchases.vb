@@ -20,7 +20,6 @@ Partial Friend Class frmPurchases
     Friend WithEvents txtNotes As System.Windows.Forms.TextBox
     Friend WithEvents btnInvEnquiries As System.Windows.Forms.Button
     Friend WithEvents mnuAssetsReallocate As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnApprove As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnDecline As System.Windows.Forms.ToolStripButton
     Friend WithEvents CachedcrSalesTrendsCa1 As CachedcrSalesTrendsCa
     Friend WithEvents CachedcrSalesTrendsCa2 As CachedcrSalesTrendsCa
@@ -71,8 +70,6 @@ Partial Friend Class frmPurchases
     Friend WithEvents lblVolumetricTotal As System.Windows.Forms.Label
     Friend WithEvents txtAddInfo As System.Windows.Forms.TextBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents cboApprovers As System.Windows.Forms.ComboBox
-    Friend WithEvents lblApprovers As System.Windows.Forms.Label
     Friend WithEvents pnlWHInfo As System.Windows.Forms.Panel
 
 #Region " Declarations "
@@ -127,7 +124,6 @@ Partial Friend Class frmPurchases
     Private blnConvertingRQ As Boolean
     Private blnConvertingGV As Boolean
     Private blnAdjustingPO As Boolean 'REV:5-DEC-2005 - Boolean to show PO is being adjusted
-    Private blnAdjustingRQ As Boolean
     Private blnRevAdjust As Boolean 'REV:01-NOV-2006 - Boolean to show if document being adjusted in revision.
     Private blnPosted As Boolean    'REV:31-MAR-2006 -  Flag to indicate an Exlipse Document is being edited.
     Private blnEComRemove As Boolean    'REV:14-MAY-2010 Moved to BASE  object so that ALL forms can remove ECom images.
@@ -169,7 +165,6 @@ Partial Friend Class frmPurchases
     ''' An enum field starts at the underlying value 0, whichever member that is, or none. Friend
     ''' lets any code in the assembly set it.
     ''' </summary>
-    Friend TransactionType As PurchaseType
 
     ''' <summary>
     ''' The same zero default applies to these four enums until they are assigned.
@@ -185,7 +180,6 @@ Partial Friend Class frmPurchases
     Private oSerialNumbersAdjusts As clSerialNumbersAdjusts
     Private blnSNLotCancelled As Boolean
 
-    Private oAuthorizeTracking As clAuthorizeTracking
     Private blnGridEntered As Boolean   'REV:18-AUG-2005 - This boolean is to prevent triggers of Cell entered on loading the Grid with Items.
 
     Private blnGridInvExists As Boolean    ' REV:22-NOV-2005 - Boolean flag that denotes that the a דd.programא or add. charge item has been loaded into the grid
@@ -289,7 +283,6 @@ Partial Friend Class frmPurchases
     ''' number twice keeps two entries, and Remove takes out only the first.
     ''' </summary>
     Private List_exists_RowWarn As List(Of Integer)
-    Private blnRecordInProgress As Boolean
 
     'REV: 19-NOV-2019
     Friend DimensionsList As List(Of LineDimensionProfile) 'REV:16-SEP-2019 - Created to know if there are any dimensions in the dimensions list. To denote the color coded border underline dimension button for purchases detail.
@@ -330,7 +323,6 @@ Partial Friend Class frmPurchases
     ''' instead of the root one.
     ''' </summary>
     Private listPurchaseTargetBudgetInfo As List(Of Global.Palladium.DAL.InvPurchaseTargetBudgetInfo)
-    Private listPurchaseTargetBudgetCalculation As List(Of Global.Palladium.DAL.InvPurchaseTargetBudgetInfo)
 
     Private blnIsNewAssetAdded As Boolean   'rev:15-NOV-2021 : To revert sequence no
 
@@ -351,8 +343,6 @@ Partial Friend Class frmPurchases
     Private lstTempPurchasePrice As List(Of ClPurchasePrice)
 
     ' REV:27-MAR-2022
-    Private strDeclineReasonCode As String
-    Private strDeclineReasonDesc As String
 
     ' REV:16-MAY-2022
     Private intDeletingRowNo As Integer
@@ -374,7 +364,6 @@ Partial Friend Class frmPurchases
     ''' </summary>
     Public eTIMSStockTypeValue As clInvEntry.eTIMSStockType
 
-    Public blnApproverCancelled As Boolean
 
     Public blnLoadApproverDoc As Boolean
 

@@ -19,7 +19,6 @@ Partial Public Class frmSales
     'VERSION: 2.3.0.11
     '******************************************
     Public intModule As Integer
-    Private blnApplyToAllLines As Boolean
     Private blnIsClearForm As Boolean
     Private RoundingAmount As Decimal
 

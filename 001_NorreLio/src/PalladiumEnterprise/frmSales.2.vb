@@ -23,7 +23,6 @@ Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
     Public ReferenceProcessDocsSales As mEnums.PL_Processing
-    Friend TransactionType As SalesType
     Private strPODGuid As String
     Public cashGuardHelper As CashGuardHelper
     Public CashGuardInsertedAmount As Decimal
@@ -32,7 +31,6 @@ Partial Public Class frmSales
     Public blnLoadApproverDoc As Boolean
     Public strApproverDocNumber As String
 
-    Friend WithEvents flxSales As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
 
     Private Sub frmSales_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

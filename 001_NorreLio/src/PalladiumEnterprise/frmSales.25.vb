@@ -16,7 +16,6 @@ Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
     Private oTradeDiscounts As clTradeDiscounts
-    Private lstBOM As List(Of Global.Palladium.DAL.InvBOM)
     Private strLastApprover As String
 
     Friend Function GetLineMarginPercentage(ByVal Row As Integer, Optional strDocId As String = "", Optional BOMRow As Integer = 0) As Decimal

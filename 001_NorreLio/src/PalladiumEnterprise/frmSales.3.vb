@@ -14,8 +14,6 @@ Partial Public Class frmSales
 
 #Region "Variables"
     Private blnDontCalcTotals As Boolean
-    Private dtePickerStartDate As Date
-    Private dtePickerEndDate As Date
     Public blnIsCreditNoteFromInvoice As Boolean
 #End Region
 

@@ -4,7 +4,6 @@ Partial Class frmSales
 
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
     Friend WithEvents txtReference As System.Windows.Forms.TextBox
     Friend WithEvents tlpTotals As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Label6 As System.Windows.Forms.Label
@@ -19,7 +18,6 @@ Partial Class frmSales
     Friend WithEvents lblShipTo As System.Windows.Forms.Label
     Friend WithEvents txtCustomerInfo As System.Windows.Forms.TextBox
     Friend WithEvents lblCust As System.Windows.Forms.Label
-    Friend WithEvents txtCustNumber As System.Windows.Forms.TextBox
     Friend WithEvents chkDocFormAll As System.Windows.Forms.CheckBox
     Friend WithEvents cboDocForm As System.Windows.Forms.ComboBox
     Friend WithEvents lblDocForm As System.Windows.Forms.Label

@@ -28,11 +28,9 @@ Partial Public Class frmSales
 
     Friend WithEvents btnExcelOrderImport As System.Windows.Forms.Button
     Friend WithEvents mnuExcelOrderImport As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents dtpReqDate As Global.Palladium.Controls.ExtendedDateTimePicker
     Friend WithEvents chkPODRequired As System.Windows.Forms.CheckBox
     Friend WithEvents tssPOD As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnPOD As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnCRM As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnLoadBOM As System.Windows.Forms.Button
     Friend WithEvents btnConvertIssueReq As System.Windows.Forms.ToolStripButton
     Friend WithEvents lblLPONumber As System.Windows.Forms.Label

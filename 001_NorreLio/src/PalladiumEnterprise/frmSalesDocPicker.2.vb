@@ -20,8 +20,6 @@ Partial Friend Class frmSalesDocPicker
     ''' Read by the caller after OK. This form sets it only when exactly one row is checked with
     ''' multiple selection allowed.
     ''' </summary>
-    Friend strPickedDocNumber As String
-    Private dal As Global.Palladium.DAL.DAL
 
     Private Sub frmSalesDocPicker_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try

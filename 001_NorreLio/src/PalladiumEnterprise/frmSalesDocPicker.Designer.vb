@@ -453,18 +453,5 @@ Partial Class frmSalesDocPicker
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents OK_Button As System.Windows.Forms.Button
-    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-    Friend WithEvents pnlDates As System.Windows.Forms.Panel
-    Friend WithEvents dtpEnd As System.Windows.Forms.DateTimePicker
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents dtpStart As System.Windows.Forms.DateTimePicker
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtSearch As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents btnSearch As System.Windows.Forms.ToolStripButton
-    Friend WithEvents cmdRefresh As System.Windows.Forms.Button
 End Class
 End Namespace

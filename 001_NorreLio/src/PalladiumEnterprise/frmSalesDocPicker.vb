@@ -4,38 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Friend Class frmSalesDocPicker
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtCustName As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents btnCustLookup As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents cboSort As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents tssShowQuotes As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents cboShowQuotes As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents lblShowQuotes As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents tssDeliveryRoute As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents lblDeliveryRoute As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents txtDeliveryRoute As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents btnDeliveryRouteLookup As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tssBookmarks As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnBookmarks As System.Windows.Forms.ToolStripButton
-    Friend WithEvents chkOrigInvoices As System.Windows.Forms.CheckBox
-    Friend WithEvents btnAdvancedSearch As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tssFilter As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents cboLocation As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents cboDepartment As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents lblFilter As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents tssLocDept As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents flxSalesDoc As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents btnExpandCollapse As System.Windows.Forms.ToolStripButton
-    Friend WithEvents flxPicker As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents tmrCapture As System.Windows.Forms.Timer
 
-    Dim invToFind As TypeToFind
-    Dim dtePickerStartDate As DateTime
-    Dim dtePickerEndDate As DateTime
     Dim blnBookmarks As Boolean = False
     Dim blnIsFreehandQuote As Boolean = False
     Dim blnIsConverting As Boolean = False

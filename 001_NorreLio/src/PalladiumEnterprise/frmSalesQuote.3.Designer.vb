@@ -31,7 +31,6 @@ Partial Class frmSalesQuote
     Friend WithEvents lblMarkMarg As Label
     Friend WithEvents nudTotalMarkup As NumericUpDown
     Friend WithEvents nudTotalCost As NumericUpDown
-    Friend WithEvents txtCustNumber As TextBox
     Friend WithEvents cmdCustLookup As Button
     Friend WithEvents cboDelLocations As ComboBox
     Friend WithEvents ToolStripSeparator3 As ToolStripSeparator

@@ -24,7 +24,6 @@ Partial Class frmSalesQuote
     Friend WithEvents mnuSales As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSalesProjects As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnUpsellItem As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuUpsellItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnLocation As System.Windows.Forms.Button

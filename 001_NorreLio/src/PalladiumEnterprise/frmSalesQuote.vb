@@ -13,7 +13,6 @@ Partial Public Class frmSalesQuote
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents flxSales As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents tpgOptions As System.Windows.Forms.TabPage
     Friend WithEvents cboField12 As System.Windows.Forms.ComboBox
     Friend WithEvents cboField11 As System.Windows.Forms.ComboBox
@@ -121,9 +120,7 @@ Partial Public Class frmSalesQuote
     Private blnUseMarkup As Boolean
     Private decMarkMargPercent As Decimal
     Private blnARClearDocs As Boolean
-    Private blnUpsellItemLoad As Boolean
     Private blnCopyNoUpsell As Boolean
-    Private decQuantityUpsell As Decimal
     Private strCustomerName As String
     Private SalesPersonRequired As PL_SalesPersonReq
     Private DepartmentRequired As PL_DepartmentReq

@@ -5,18 +5,14 @@ Partial Class frmWHReceiving
     Friend WithEvents mnuReportJournalEntry As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportUserEntered As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents txtVendNumber As System.Windows.Forms.TextBox
     Friend WithEvents txtShipTo As System.Windows.Forms.TextBox
     Friend WithEvents lblShipTo As System.Windows.Forms.Label
     Friend WithEvents txtVendorInfo As System.Windows.Forms.TextBox
     Friend WithEvents lblVend As System.Windows.Forms.Label
-    Friend WithEvents dtpDocDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents tpgItems As System.Windows.Forms.TabPage
-    Friend WithEvents flxPurchases As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents tpgOptions As System.Windows.Forms.TabPage
     Friend WithEvents cboField12 As System.Windows.Forms.ComboBox
     Friend WithEvents cboField11 As System.Windows.Forms.ComboBox
@@ -46,7 +42,6 @@ Partial Class frmWHReceiving
     Friend WithEvents txtNotes As System.Windows.Forms.TextBox
     Friend WithEvents btnJournal As System.Windows.Forms.ToolStripButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txtPONumber As System.Windows.Forms.TextBox
     Friend WithEvents dtpRequested As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtDeliveryNoteNumber As System.Windows.Forms.TextBox

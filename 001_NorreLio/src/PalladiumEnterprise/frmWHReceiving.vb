@@ -70,7 +70,6 @@ Partial Public Class frmWHReceiving
 
 #Region "Module Wide Variables"
     Private dal As Global.Palladium.DAL.DAL
-    Private oTaxCodes As NorreLio.Palladium.Common.Tax.clTaxCodes
 
     '-this holds the currency code of the selected vendor
     Private strVendCurrencyCode As String
@@ -82,10 +81,8 @@ Partial Public Class frmWHReceiving
     Private oVendorExemptions As NorreLio.Palladium.Common.Tax.clTaxExemptions
 
     '- holds the next GRV Number
-    Private lngNextGRNumber As Long
 
     'flag used to indicate if the document is being updated/adjusted
-    Private blnAdjusting As Boolean
 
     'flag is used to indicate if the document has been posted
     Private blnPosted As Boolean
@@ -103,13 +100,10 @@ Partial Public Class frmWHReceiving
     Private intGRVAccrualType As Integer
 
     'Flag for tax code change
-    Private blnTaxCodeChanged As Boolean
 
     'Dropshipments
-    Private blnDropShipments As Boolean
 
     'AR Delivery Advance SO
-    Private blnARDelAdvSO As Boolean
 
     'Document journal created for adjustments
     Private lngAdjJournalID As Long
@@ -133,13 +127,11 @@ Partial Public Class frmWHReceiving
     Private oSerialNumbersAdjusts As clSerialNumbersAdjusts
 
     '- currency values
-    Private decSubTotal As Decimal
     ''' <summary>
     ''' Currency totals are Decimal so sums stay exact in base ten, e.g. 0.10 + 0.20 gives exactly
     ''' 0.30, which Double cannot hold. All three start at 0.
     ''' </summary>
     Private decVATTotal As Decimal
-    Private decGrandTotal As Decimal
 
     'Exchange Rate
     Private decExchangeRate As Decimal
@@ -167,8 +159,6 @@ Partial Public Class frmWHReceiving
     Private blnFQConvert As Boolean
 
     'SO Copy
-    Private blnSOCopy As Boolean
-    Private blnSOCopyMulti As Boolean
 
     'Bookmark
     Private blnBookmark As Boolean
@@ -193,7 +183,6 @@ Partial Public Class frmWHReceiving
     ''' and with the default comparer keys match case-sensitively, so every lookup must use exactly
     ''' the spelling the key was added with.
     ''' </summary>
-    Private dicMandatoryFields As Dictionary(Of String, Boolean)
 #End Region
     'Temp file name for document
     Private strTempGuid As String

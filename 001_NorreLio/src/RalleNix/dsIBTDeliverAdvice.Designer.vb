@@ -8,25 +8,15 @@ Partial Public Class dsIBTDeliverAdvice
     Partial Public Class tblIBTDelivaryAdviceSerialDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblIBTDelivaryAdviceSerialRow)
         
-        Private columnstrTrfDocID As Global.System.Data.DataColumn
         
-        Private columnintLineNo As Global.System.Data.DataColumn
         
-        Private columnstrSerialNumber As Global.System.Data.DataColumn
         
-        Private columndecQty As Global.System.Data.DataColumn
         
-        Private columnstrUnit As Global.System.Data.DataColumn
         
-        Private columnlngID As Global.System.Data.DataColumn
         
-        Private columnbitExpiryDate As Global.System.Data.DataColumn
         
-        Private columndteExpiryDate As Global.System.Data.DataColumn
         
-        Private columnbitDimensionExist As Global.System.Data.DataColumn
         
-        Private columnstrDimension As Global.System.Data.DataColumn
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event tblIBTDelivaryAdviceSerialRowChanging As tblIBTDelivaryAdviceSerialRowChangeEventHandler

@@ -273,49 +273,27 @@ Partial Public Class dsManWIP
     Partial Public Class tblManWIPCompLabDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblManWIPCompLabRow)
         
-        Private columnstrWIPDocID As Global.System.Data.DataColumn
         
-        Private columnintLineNo As Global.System.Data.DataColumn
         
-        Private columnstrLabCode As Global.System.Data.DataColumn
         
-        Private columnstrDesc As Global.System.Data.DataColumn
         
-        Private columndecVariableHours As Global.System.Data.DataColumn
         
-        Private columndecVariableRate As Global.System.Data.DataColumn
         
-        Private columndecSetupHours As Global.System.Data.DataColumn
         
-        Private columndecSetupRate As Global.System.Data.DataColumn
         
-        Private columndecBreakdownHours As Global.System.Data.DataColumn
         
-        Private columndecBreakdownRate As Global.System.Data.DataColumn
         
-        Private columndecAmount As Global.System.Data.DataColumn
         
-        Private columndecPostedVariableHours As Global.System.Data.DataColumn
         
-        Private columndecPostedSetupHours As Global.System.Data.DataColumn
         
-        Private columndecPostedBreakdownHours As Global.System.Data.DataColumn
         
-        Private columndecPostedAmount As Global.System.Data.DataColumn
         
-        Private columndecPostVariableHours As Global.System.Data.DataColumn
         
-        Private columndecPostSetupHours As Global.System.Data.DataColumn
         
-        Private columndecPostBreakdownHours As Global.System.Data.DataColumn
         
-        Private columndecPostAmount As Global.System.Data.DataColumn
         
-        Private columnlngID As Global.System.Data.DataColumn
         
-        Private columnstrBOMNumber As Global.System.Data.DataColumn
         
-        Private columnstrWCCode As Global.System.Data.DataColumn
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _

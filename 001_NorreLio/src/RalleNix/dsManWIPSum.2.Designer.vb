@@ -413,7 +413,6 @@ Partial Public Class dsManWIPSum
     Partial Public Class tblManWIPCompInvRow
         Inherits Global.System.Data.DataRow
         
-        Private tabletblManWIPCompInv As tblManWIPCompInvDataTable
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _

@@ -8,171 +8,88 @@ Partial Public Class dsPurchInv
     Partial Public Class tblInvDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblInvRow)
         
-        Private columnstrPartNumber As Global.System.Data.DataColumn
         
-        Private columnstrDesc As Global.System.Data.DataColumn
         
-        Private columnintType As Global.System.Data.DataColumn
         
-        Private columnstrCategory As Global.System.Data.DataColumn
         
-        Private columnstrAcctSet As Global.System.Data.DataColumn
         
-        Private columnintExpAcct As Global.System.Data.DataColumn
         
-        Private columndecCostOnPO As Global.System.Data.DataColumn
         
-        Private columnbitUseLPPOnPO As Global.System.Data.DataColumn
         
-        Private columnintReorderQty As Global.System.Data.DataColumn
         
-        Private columnstrBuyUnit As Global.System.Data.DataColumn
         
-        Private columnstrStockUnit As Global.System.Data.DataColumn
         
-        Private columndecBuyToStock As Global.System.Data.DataColumn
         
-        Private columnbitAllowPriceChg As Global.System.Data.DataColumn
         
-        Private columndteDateLastSale As Global.System.Data.DataColumn
         
-        Private columndteLastPurchase As Global.System.Data.DataColumn
         
-        Private columndecLastPPUnit As Global.System.Data.DataColumn
         
-        Private columndteLastUpdated As Global.System.Data.DataColumn
         
-        Private columnbitUseBOM As Global.System.Data.DataColumn
         
-        Private columnintBOMQty As Global.System.Data.DataColumn
         
-        Private columnstrAddInfo As Global.System.Data.DataColumn
         
-        Private columnbitInactive As Global.System.Data.DataColumn
         
-        Private columndecSumAvail As Global.System.Data.DataColumn
         
-        Private columndecSumAlloc As Global.System.Data.DataColumn
         
-        Private columndecSumOnHand As Global.System.Data.DataColumn
         
-        Private columndecSumValue As Global.System.Data.DataColumn
         
-        Private columndecSumOnOrder As Global.System.Data.DataColumn
         
-        Private columndecSumOpenQty As Global.System.Data.DataColumn
         
-        Private columndecSumOpenValue As Global.System.Data.DataColumn
         
-        Private columndecSumValYearStart As Global.System.Data.DataColumn
         
-        Private columndecSumQtyYearStart As Global.System.Data.DataColumn
         
-        Private columndecSumAmtSoldYTD As Global.System.Data.DataColumn
         
-        Private columndecSumAmtSoldLY As Global.System.Data.DataColumn
         
-        Private columndecSumQtySoldYTD As Global.System.Data.DataColumn
         
-        Private columndecSumQtySoldLY As Global.System.Data.DataColumn
         
-        Private columndecSumCOGSYTD As Global.System.Data.DataColumn
         
-        Private columndecSumCOGSLY As Global.System.Data.DataColumn
         
-        Private columnintSumNumTransYTD As Global.System.Data.DataColumn
         
-        Private columnintSumNumTransLY As Global.System.Data.DataColumn
         
-        Private columnbitAutoBuild As Global.System.Data.DataColumn
         
-        Private columnstrField1 As Global.System.Data.DataColumn
         
-        Private columnstrField2 As Global.System.Data.DataColumn
         
-        Private columnstrField3 As Global.System.Data.DataColumn
         
-        Private columnstrField4 As Global.System.Data.DataColumn
         
-        Private columnstrField5 As Global.System.Data.DataColumn
         
-        Private columnstrField6 As Global.System.Data.DataColumn
         
-        Private columnstrBarCode As Global.System.Data.DataColumn
         
-        Private columndecStandardCost As Global.System.Data.DataColumn
         
-        Private columnstrBinLoc As Global.System.Data.DataColumn
         
-        Private columnbitItemNumConvUsed As Global.System.Data.DataColumn
         
-        Private columnstrSellUnit As Global.System.Data.DataColumn
         
-        Private columnstrSellStockUnit As Global.System.Data.DataColumn
         
-        Private columndecSellFromStock As Global.System.Data.DataColumn
         
-        Private columnstrItemSegment1 As Global.System.Data.DataColumn
         
-        Private columnstrItemSegment2 As Global.System.Data.DataColumn
         
-        Private columnstrItemSegment3 As Global.System.Data.DataColumn
         
-        Private columnstrItemSegment4 As Global.System.Data.DataColumn
         
-        Private columnstrInvNumConv As Global.System.Data.DataColumn
         
-        Private columnbitInvSerialType As Global.System.Data.DataColumn
         
-        Private columnstrInvSerialType As Global.System.Data.DataColumn
         
-        Private columndecRepairCharge As Global.System.Data.DataColumn
         
-        Private columnstrBarCode2 As Global.System.Data.DataColumn
         
-        Private columnbitVoucherEnabled As Global.System.Data.DataColumn
         
-        Private columnstrVoucherCode As Global.System.Data.DataColumn
         
-        Private columndecDefSaleQty As Global.System.Data.DataColumn
         
-        Private columnstrExtendedDesc As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnSI As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnSO As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnSQ As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnSFHQ As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnCR As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnPI As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnPO As Global.System.Data.DataColumn
         
-        Private columnbitInvExtDescOnPQ As Global.System.Data.DataColumn
         
-        Private columnbitWebstoreItem As Global.System.Data.DataColumn
         
-        Private columndecMass As Global.System.Data.DataColumn
         
-        Private columndecVolumetricWeight As Global.System.Data.DataColumn
         
-        Private columnstrUnitOfMeasure As Global.System.Data.DataColumn
         
-        Private columndecW As Global.System.Data.DataColumn
         
-        Private columndecH As Global.System.Data.DataColumn
         
-        Private columndecD As Global.System.Data.DataColumn
         
-        Private columndecCube As Global.System.Data.DataColumn
         
-        Private columndecFactor As Global.System.Data.DataColumn
         
-        Private columndecSumManuf As Global.System.Data.DataColumn
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event tblInvRowDeleting As tblInvRowChangeEventHandler

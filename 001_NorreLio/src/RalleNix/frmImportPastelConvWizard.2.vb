@@ -4,7 +4,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents chkWizAccountSets As CheckBox
 
 #Region "Helper Methods"
 

@@ -17,21 +17,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmImportPastelConvWizard
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents flxMapTerms As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents lblWizTermsData As System.Windows.Forms.Label
-    Friend WithEvents chkWizTerms As System.Windows.Forms.CheckBox
-    Friend WithEvents flxTaxCodes As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxMapTaxCodes As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxImportInvItem As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxImportInvService As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents btnNext As System.Windows.Forms.Button
-    Friend WithEvents flxAccountSetInv As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxAccountSetServ As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents flxUnassignedAS As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents btnAssignAS As System.Windows.Forms.Button
 
-    Dim blnAccSetAsset As Boolean
-    Dim bitEvo As Boolean
 
     ''' <summary>
     ''' Each data row becomes "code&lt;Tab&gt;description|". For example, rows (A, Standard) and (Z,

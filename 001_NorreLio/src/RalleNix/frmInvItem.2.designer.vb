@@ -17,7 +17,6 @@ Partial Class frmInvItem
     Friend WithEvents optService As System.Windows.Forms.RadioButton
     Friend WithEvents gbxItemControl As System.Windows.Forms.GroupBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents nudBOMQty As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents gbxUnits As System.Windows.Forms.GroupBox
     Friend WithEvents txtStockUnits As System.Windows.Forms.TextBox
@@ -66,6 +65,5 @@ Partial Class frmInvItem
     Friend WithEvents cmdRemove As System.Windows.Forms.Button
     Friend WithEvents cmdAddTax As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents lstExempt As System.Windows.Forms.ListBox
 End Class
 End Namespace

@@ -5,14 +5,8 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmJournalEntry
     Inherits System.Windows.Forms.Form
 
-    Private strREName As String
     Private strDeclineReasonCode As String
     Private strDeclineReasonDesc As String
-    Friend WithEvents dtpDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents nudCredits As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudExchange As System.Windows.Forms.NumericUpDown
-    Friend WithEvents flxApprovers As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents cboApprovers As System.Windows.Forms.ComboBox
     Friend WithEvents tooltipForApproverData As C1.Win.C1SuperTooltip.C1SuperTooltip
 
     ''' <summary>

@@ -4,9 +4,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureBOM
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cboLocation As System.Windows.Forms.ComboBox
-    Friend WithEvents txtPartNumber As System.Windows.Forms.TextBox
-    Friend WithEvents lblBOMID As System.Windows.Forms.Label
 
 #Region "Methods"
 

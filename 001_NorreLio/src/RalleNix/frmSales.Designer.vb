@@ -2,30 +2,19 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Class frmSales
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents flxSales As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents C1SuperTooltip1 As C1.Win.C1SuperTooltip.C1SuperTooltip
-    Friend WithEvents btnEditBuyoutCost As System.Windows.Forms.Button
-    Friend WithEvents dtpDueDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents toolPayment As System.Windows.Forms.ToolStrip
-    Friend WithEvents lblPayment As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents cboPayment As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents btnSplitPayment As System.Windows.Forms.ToolStripButton
-    Friend WithEvents txtAcctNumber As System.Windows.Forms.ToolStripLabel
     Friend WithEvents btnChangeDocInfo As System.Windows.Forms.ToolStripButton
     Friend WithEvents txtAcctDesc As System.Windows.Forms.ToolStripLabel
     Friend WithEvents cmdReceiptAcct As System.Windows.Forms.ToolStripButton
     Friend WithEvents tssChangeDocInfo As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnViewPrice As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnNew As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnPrev As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnNext As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents btnAdjust As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnCredit As System.Windows.Forms.ToolStripButton
-    Friend WithEvents btnConvert As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnConvertDA As System.Windows.Forms.ToolStripButton
     Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator

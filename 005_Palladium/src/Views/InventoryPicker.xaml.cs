@@ -129,7 +129,7 @@ namespace Palladium.Views
         /// </summary>
         private void InventoryPickerViewModel_EventOpenInvLocationPicker(string partNumber)
         {
-            InvLocationPickerViewModel invLocationPickerViewModel = new InvLocationPickerViewModel(partNumber);
+            InvLocationPickerViewModel invLocationPickerViewModel = new InvLocationPickerViewModel(partNumber, false);
             invLocationPickerViewModel.IsOkVisible = false;
             invLocationPickerViewModel.CancelText = "Done";
             invLocationPickerViewModel.WindowTitle = SystemVariables.InvLocationPickerTitle2;

@@ -97,7 +97,7 @@ namespace Palladium.Views
             }
             else if (e.Column.FieldName == "ExpiryDate")
             {
-                _serialNumbersPickersViewModel.SerialNumberAfterEdit();
+                _serialNumbersPickersViewModel.SerialNumberAfterEdit(false);
             }
             else if (e.Column.FieldName == "Quantity")
             {
@@ -193,7 +193,7 @@ namespace Palladium.Views
         private bool _serialNumbersPickersViewModel_EventOpenGridEditForm()
         {
             bool? IsOk = false;
-            Palladium.PointOfSale.POSSerialNumberDataEdit frmSerialNumberDataEdit = new PointOfSale.POSSerialNumberDataEdit(_serialNumbersPickersViewModel);
+            Palladium.PointOfSale.POSSerialNumberDataEdit frmSerialNumberDataEdit = new Palladium.PointOfSale.POSSerialNumberDataEdit(_serialNumbersPickersViewModel);
             frmSerialNumberDataEdit.Owner = this;
             IsOk = frmSerialNumberDataEdit.ShowDialog();
 

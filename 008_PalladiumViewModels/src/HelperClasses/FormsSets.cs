@@ -23,7 +23,7 @@ namespace Palladium.ViewModels.HelperClasses
             { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
             { "ReceivablesEmailCN", "col44" }, { "ReceivablesEmailRC", "col46" }, { "ReceivablesEmailST", "col49" },
             { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" },
-            { "WarehouseEmailPS", "col57" }, { "WarehouseEmailMF", "col58" }
+            { "WarehouseEmailPS", "col57" }, { "WarehouseEmailMF", "col58" }, { "SP", "strSP" }, { "WarehouseEmailSP", "col56" }
         };
 
         // Document key -> printer column in tblFormsP.
@@ -38,7 +38,7 @@ namespace Palladium.ViewModels.HelperClasses
         // The warehouse documents (pick ticket, packing slip, manifest and their labels) and their built-in layouts.
         private static readonly Dictionary<string, string> WarehouseDefaults = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
         {
-            { "TK", "Ent_PickTicket" }, { "SH", "Ent_PackSlip" }, { "MS", "Ent_Manifest" },
+            { "TK", "Ent_PickTicket" }, { "SH", "Ent_PackSlip" }, { "MS", "Ent_Manifest" }, { "SP", "Ent_StockPick" },
             { "SHLBL", "Ent_ShipLabel" }, { "MSLBL", "Ent_ContainerLabel" }
         };
 
@@ -88,6 +88,9 @@ namespace Palladium.ViewModels.HelperClasses
         public string SHLBLReport { get { return FormOrDefault("SHLBL"); } }
         public string MSLBLReport { get { return FormOrDefault("MSLBL"); } }
         public string MSDefault { get { return DefaultForm("MS"); } }
+        public string SPDefault { get { return DefaultForm("SP"); } }
+        public bool SPShowTotalsOnDoc { get { return ShowTotalsOnDoc("SP"); } }
+        public string WarehouseEmailSP { get { Fetch(new[] { "WarehouseEmailSP" }); return Form("WarehouseEmailSP"); } }
         public bool TKShowTotalsOnDocNew { get { return _showTotalsOnDocTK; } }
         public string WarehouseEmailPS { get { return Form("WarehouseEmailPS"); } }
         public string WarehouseEmailMF { get { return Form("WarehouseEmailMF"); } }
@@ -124,27 +127,30 @@ namespace Palladium.ViewModels.HelperClasses
             Fetch(FormColumns.Keys.Where(key => key.StartsWith(pTransType, StringComparison.OrdinalIgnoreCase)).ToList());
         }
 
-        /// <summary>
-        /// Reads the warehouse documents' forms, printers and e-mail texts. The pick ticket shows
-        /// totals as the tier that supplies its form says; with no form set either tier's flag will do.
-        /// </summary>
+        /// <summary>Reads the warehouse documents' forms, printers and e-mail texts.</summary>
         public async Task LoadDataDocuments()
         {
             Fetch(WarehouseDefaults.Keys.Concat(new[] { "WarehouseEmailPS", "WarehouseEmailMF" }).ToList());
+            _showTotalsOnDocTK = ShowTotalsOnDoc("TK");
+        }
+
+        // The stock pick and pick ticket forms show totals as the tier that supplies the form says;
+        // with no form set either tier's flag will do.
+        private bool ShowTotalsOnDoc(string pForm)
+        {
             string connectionString = string.IsNullOrEmpty(_connectionString) ? new BaseViewModelDB().GetConnectionString() : _connectionString;
             using (SqlConnection connection = new SqlConnection(connectionString))
             {
                 connection.Open();
                 Dictionary<string, object> globalRow = ReadRow(connection, "SELECT * FROM tblForms WHERE bitGlobal = 1");
                 Dictionary<string, object> localRow = _globalSet ? null : ReadRow(connection, "SELECT * FROM tblForms WHERE bitGlobal = 0 AND strMachine = @SQMachName");
-                bool localTotals = Value(localRow, "bitShowTotalsOnDocTK") == bool.TrueString;
-                bool globalTotals = Value(globalRow, "bitShowTotalsOnDocTK") == bool.TrueString;
-                if (Value(localRow, "strTK").Length > 0)
-                    _showTotalsOnDocTK = localTotals;
-                else if (Value(globalRow, "strTK").Length > 0)
-                    _showTotalsOnDocTK = globalTotals;
-                else
-                    _showTotalsOnDocTK = localTotals || globalTotals;
+                bool localTotals = Value(localRow, "bitShowTotalsOnDoc" + pForm) == bool.TrueString;
+                bool globalTotals = Value(globalRow, "bitShowTotalsOnDoc" + pForm) == bool.TrueString;
+                if (Value(localRow, "str" + pForm).Length > 0)
+                    return localTotals;
+                if (Value(globalRow, "str" + pForm).Length > 0)
+                    return globalTotals;
+                return localTotals || globalTotals;
             }
         }
 

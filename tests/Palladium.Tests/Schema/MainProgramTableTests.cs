@@ -1,7 +1,8 @@
 // Tables that 001 fills both with column-less INSERTs and with named ones, on a fresh CreateDB
 // database: the warehouse's pick-ticket lines (frmWHPickTickets.WriteDetailLine), the business
-// intelligence cube views (frmBusinessIntelligence / frmUserMgr) and the purchase-order approval
-// header (frmPurchases.30 / ClPOApprovers), and the contract billing lines (012's contract billing
+// intelligence cube views (frmBusinessIntelligence / frmUserMgr), the customer-category discount
+// matrix (frmCustomerCats), the purchase-order approval header (frmPurchases.30 /
+// ClPOApprovers) and the contract billing lines (012's contract billing
 // repository, winProcessContractBilling).
 using System;
 using System.Data.SqlClient;
@@ -90,6 +91,19 @@ namespace Palladium.Tests.Schema
                 read.Parameters["@SQstrUserName"].Value = "Administrator";
                 Assert.Equal(true, read.ExecuteScalar());
                 Assert.Equal(definition, new SqlCommand("SELECT Coalesce(T2.strViewDefinition,T1.strViewDefinition) strViewDefinition FROM tblCubes T1 LEFT OUTER JOIN tblUsersCubeViews T2 on T1.strCubeName = T2.strCubeName and T2.strUserName = 'Clerk' where T1.strCubeName = 'Sales By Region'", cn).ExecuteScalar());
+            }
+        }
+
+        [Fact]
+        public void NewCustomerCategoryGetsANoDiscountRowPerItemCategory()
+        {
+            using (var cn = new SqlConnection(_cnn))
+            {
+                cn.Open();
+                Execute(cn, "INSERT INTO tblInvCat (strCategory) VALUES ('TOOLS'); INSERT INTO tblCustomerCat (strCustCategory) VALUES ('TRADE')");
+                // frmCustomerCats seeds the matrix for the new category.
+                Assert.Equal(1, Execute(cn, "INSERT INTO tblDiscountMatrix SELECT tblCustomerCat.strCustCategory, tblInvCat.strCategory, 0, GetDate() FROM tblInvCat CROSS JOIN tblCustomerCat WHERE tblCustomerCat.strCustCategory = @SQCategory", ("@SQCategory", "TRADE")));
+                Assert.Equal(0m, new SqlCommand("SELECT decDiscount FROM tblDiscountMatrix WHERE strCustCategory = 'TRADE' AND strInvCategory = 'TOOLS'", cn).ExecuteScalar());
             }
         }
 

@@ -5520,7 +5520,7 @@ GO
 CREATE TABLE [dbo].[tblJournalEntryDoc_GLApprovals] (
     [strJEno] nvarchar(100) NULL,
     [intGroupId] int NULL,
-    [numGLNApprovalStatus] nvarchar(100) NULL
+    [numGLNApprovalStatus] int NULL
 )
 GO
 
@@ -7131,7 +7131,7 @@ GO
 CREATE TABLE [dbo].[tblOrdersDoc_CNApprovals] (
     [intGroupId] int NULL,
     [strOrdDocID] nvarchar(100) NULL,
-    [numCNApprovalStatus] nvarchar(100) NULL
+    [numCNApprovalStatus] int NULL
 )
 GO
 
@@ -23297,4 +23297,29 @@ GO
 ALTER TABLE [dbo].[tblPQApprovalsGroup] ADD [ID] int NULL
 GO
 ALTER TABLE [dbo].[tblJournalEntryDocApprovalPending] ADD [dteJournalDate] datetime NULL, [strComment] nvarchar(max) NULL
+GO
+
+-- The default approval notifications are message templates (001's ClPOApprovers saves the
+-- e-mail and SMS texts in them), not flags.
+ALTER TABLE [dbo].[tblApprovalsNotifications] ALTER COLUMN [NotificationSMS] nvarchar(max) NULL
+GO
+ALTER TABLE [dbo].[tblApprovalsNotifications] ALTER COLUMN [NotificationEMAIL] nvarchar(max) NULL
+GO
+
+-- An item's sales targets by period (the inventory browser's targets tab, 012 BrowserInvService).
+CREATE TABLE [dbo].[tblInvSalesTargets] (
+    [strPartNumber] nvarchar(100) NOT NULL PRIMARY KEY,
+    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
+    [decPeriod12] decimal(19,4) NULL DEFAULT 0
+)
 GO
