@@ -154,7 +154,7 @@ namespace Palladium.BusinessService
 
         // ---- bins of document lines -------------------------------------------------------------
 
-        private static long BinOf(InvDocDTBinEntity bin) => bin.ActualBinID != 0 ? bin.ActualBinID : Convert.ToInt64(string.IsNullOrEmpty(bin.BinId) ? bin.BinID : bin.BinId);
+        private static long BinOf(InvDocDTBinEntity bin) => bin.ActualBinID != 0 ? bin.ActualBinID : (bin.BinId != 0 ? bin.BinId : Convert.ToInt64(bin.BinID));
 
         /// <summary>Replaces the bin rows of the documents in the list with the list's rows.</summary>
         private int SaveDocBins(string table, string docColumn, IEnumerable<InvDocDTBinEntity> bins)

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Enums;
 using Palladium.Entities;
 
@@ -27,6 +28,9 @@ namespace Palladium.BusinessService
             public string Table, Key, Lines, Where;
             public bool HasCleared, HasBookmark, HasWorkshop;
         }
+
+        /// <summary>A credit note: numbered CN… or owed back by the customer (its customer transaction a credit note).</summary>
+        private static readonly string CreditNote = "(H.strInvDocID LIKE 'CN%' OR EXISTS (SELECT 1 FROM tblCustTrans T WHERE T.strInvDocID = H.strInvDocID AND T.intTransType = " + (int)mEnums.PL_CustTransType.CRNOTE + "))";
 
         private static Source SourceOf(SalesDocPickerTypeToFind type)
         {
@@ -59,11 +63,11 @@ namespace Palladium.BusinessService
                 case SalesDocPickerTypeToFind.CreditNote:
                 case SalesDocPickerTypeToFind.OpenCreditNote:
                 case SalesDocPickerTypeToFind.WorkshopCreditNote:
-                    return Invoices("H.strInvDocID LIKE 'CN%'");
+                    return Invoices(CreditNote);
                 case SalesDocPickerTypeToFind.AllInvoices:
                     return Invoices("1 = 1");
                 default:
-                    return Invoices("H.strInvDocID NOT LIKE 'CN%'");
+                    return Invoices("NOT " + CreditNote);
             }
         }
 

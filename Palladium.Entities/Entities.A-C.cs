@@ -2357,8 +2357,8 @@ namespace Palladium.Entities
         public int ChargeonDay { get => _chargeonDay; set => Set(ref _chargeonDay, value); }
         private string _contBillTypeDesc;
         public string ContBillTypeDesc { get => _contBillTypeDesc; set => Set(ref _contBillTypeDesc, value); }
-        private bool _isInactive;
-        public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
+        private bool? _isInactive;
+        public bool? IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
         private bool _isChargeImmediate;
         public bool IsChargeImmediate { get => _isChargeImmediate; set => Set(ref _isChargeImmediate, value); }
         private DateTime? _systemDate;
@@ -3025,8 +3025,8 @@ namespace Palladium.Entities
         public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private bool _isMatrixType;
         public bool IsMatrixType { get => _isMatrixType; set => Set(ref _isMatrixType, value); }
-        private decimal _vAT;
-        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
+        private string _vAT;
+        public string VAT { get => _vAT; set => Set(ref _vAT, value); }
         private bool _isCreditCtrl;
         public bool IsCreditCtrl { get => _isCreditCtrl; set => Set(ref _isCreditCtrl, value); }
         private string _oRDFormDocName;

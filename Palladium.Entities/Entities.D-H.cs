@@ -315,8 +315,8 @@ namespace Palladium.Entities
     {
         private decimal _from;
         public decimal From { get => _from; set => Set(ref _from, value); }
-        private string _to;
-        public string To { get => _to; set => Set(ref _to, value); }
+        private decimal _to;
+        public decimal To { get => _to; set => Set(ref _to, value); }
         private decimal _amount;
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _delMethodRateService;
@@ -846,8 +846,8 @@ namespace Palladium.Entities
         public int DeliveryRateType { get => _deliveryRateType; set => Set(ref _deliveryRateType, value); }
         private decimal _from;
         public decimal From { get => _from; set => Set(ref _from, value); }
-        private string _to;
-        public string To { get => _to; set => Set(ref _to, value); }
+        private decimal _to;
+        public decimal To { get => _to; set => Set(ref _to, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private int _billingMethods;

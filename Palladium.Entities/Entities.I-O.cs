@@ -323,8 +323,8 @@ namespace Palladium.Entities
 
     public partial class InvDocDTBinEntity : BaseEntity
     {
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private long _binId;
+        public long BinId { get => _binId; set => Set(ref _binId, value); }
         private decimal _qty;
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _binCode;
@@ -1094,8 +1094,8 @@ namespace Palladium.Entities
         public bool IsBCFormat { get => _isBCFormat; set => Set(ref _isBCFormat, value); }
         private bool _isDPSingleSN;
         public bool IsDPSingleSN { get => _isDPSingleSN; set => Set(ref _isDPSingleSN, value); }
-        private string _nextLotNumber;
-        public string NextLotNumber { get => _nextLotNumber; set => Set(ref _nextLotNumber, value); }
+        private int _nextLotNumber;
+        public int NextLotNumber { get => _nextLotNumber; set => Set(ref _nextLotNumber, value); }
         private string _serialNumber;
         public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
         private string _bCFlag;
@@ -1338,8 +1338,8 @@ namespace Palladium.Entities
         public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
         private bool _isSelected;
         public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
-        private int _guid;
-        public int Guid { get => _guid; set => Set(ref _guid, value); }
+        private Guid? _guid;
+        public Guid? Guid { get => _guid; set => Set(ref _guid, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
         private bool _isUseProportionateQty;
@@ -1788,8 +1788,8 @@ namespace Palladium.Entities
         public decimal PriceEaExcF { get => _priceEaExcF; set => Set(ref _priceEaExcF, value); }
         private decimal _lineTotExcF;
         public decimal LineTotExcF { get => _lineTotExcF; set => Set(ref _lineTotExcF, value); }
-        private Guid _containerItemGUID;
-        public Guid ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
+        private Guid? _containerItemGUID;
+        public Guid? ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
         private string _dimProCode;
         public string DimProCode { get => _dimProCode; set => Set(ref _dimProCode, value); }
         private bool _containerItem;
@@ -1812,10 +1812,10 @@ namespace Palladium.Entities
         public int DocLineNo { get => _docLineNo; set => Set(ref _docLineNo, value); }
         private int _dimLineNo;
         public int DimLineNo { get => _dimLineNo; set => Set(ref _dimLineNo, value); }
-        private string _dimColNo;
-        public string DimColNo { get => _dimColNo; set => Set(ref _dimColNo, value); }
-        private string _value;
-        public string Value { get => _value; set => Set(ref _value, value); }
+        private int _dimColNo;
+        public int DimColNo { get => _dimColNo; set => Set(ref _dimColNo, value); }
+        private decimal _value;
+        public decimal Value { get => _value; set => Set(ref _value, value); }
         private string _dimColHeading;
         public string DimColHeading { get => _dimColHeading; set => Set(ref _dimColHeading, value); }
         private bool _isVisible;
@@ -1844,8 +1844,8 @@ namespace Palladium.Entities
         public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _currency;
         public string Currency { get => _currency; set => Set(ref _currency, value); }
-        private long _jourID;
-        public long JourID { get => _jourID; set => Set(ref _jourID, value); }
+        private long? _jourID;
+        public long? JourID { get => _jourID; set => Set(ref _jourID, value); }
         private string _custName;
         public string CustName { get => _custName; set => Set(ref _custName, value); }
         private decimal _subTotalF;
@@ -1870,10 +1870,10 @@ namespace Palladium.Entities
         public string Notes { get => _notes; set => Set(ref _notes, value); }
         private int _paidBy;
         public int PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
-        private DateTime? _field13;
-        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
-        private DateTime? _field14;
-        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
+        private DateTime _field13;
+        public DateTime Field13 { get => _field13; set => Set(ref _field13, value); }
+        private DateTime _field14;
+        public DateTime Field14 { get => _field14; set => Set(ref _field14, value); }
         private string _reference;
         public string Reference { get => _reference; set => Set(ref _reference, value); }
         private decimal _subTotal;
@@ -1952,8 +1952,8 @@ namespace Palladium.Entities
         public string VATText { get => _vATText; set => Set(ref _vATText, value); }
         private bool _bookmark;
         public bool Bookmark { get => _bookmark; set => Set(ref _bookmark, value); }
-        private string _salesEntities;
-        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
+        private ObservableCollection<SalesEntity> _salesEntities;
+        public ObservableCollection<SalesEntity> SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private string _statusTypeCode;
         public string StatusTypeCode { get => _statusTypeCode; set => Set(ref _statusTypeCode, value); }
         private string _cNReasonCode;
@@ -2420,8 +2420,8 @@ namespace Palladium.Entities
         public string Reference { get => _reference; set => Set(ref _reference, value); }
         private string _custName;
         public string CustName { get => _custName; set => Set(ref _custName, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private DateTime _required;
         public DateTime Required { get => _required; set => Set(ref _required, value); }
         private string _userName;
@@ -2604,8 +2604,8 @@ namespace Palladium.Entities
         public bool IsDocReRated { get => _isDocReRated; set => Set(ref _isDocReRated, value); }
         private int _journalId;
         public int JournalId { get => _journalId; set => Set(ref _journalId, value); }
-        private string _invoiceDocCount;
-        public string InvoiceDocCount { get => _invoiceDocCount; set => Set(ref _invoiceDocCount, value); }
+        private int _invoiceDocCount;
+        public int InvoiceDocCount { get => _invoiceDocCount; set => Set(ref _invoiceDocCount, value); }
     }
 
     public partial class KenyaCountryTransactionHelperEntity : BaseEntity
@@ -2668,8 +2668,8 @@ namespace Palladium.Entities
         public decimal Price { get => _price; set => Set(ref _price, value); }
         private int _lineNo;
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
-        private string _lineDiscPer;
-        public string LineDiscPer { get => _lineDiscPer; set => Set(ref _lineDiscPer, value); }
+        private decimal _lineDiscPer;
+        public decimal LineDiscPer { get => _lineDiscPer; set => Set(ref _lineDiscPer, value); }
         private decimal _lineDiscAmount;
         public decimal LineDiscAmount { get => _lineDiscAmount; set => Set(ref _lineDiscAmount, value); }
         private decimal _taxRate;
@@ -2734,21 +2734,21 @@ namespace Palladium.Entities
 
     public partial class LastIDEntity : BaseEntity
     {
-        private string _invNumber;
-        public string InvNumber { get => _invNumber; set => Set(ref _invNumber, value); }
+        private long _invNumber;
+        public long InvNumber { get => _invNumber; set => Set(ref _invNumber, value); }
         private bool _isEdited;
         /// <summary>Marks the numbers as changed by the user, or (false) as just loaded.</summary>
         public void SetIsEditedFlag(bool isEdited) => _isEdited = isEdited;
-        private string _cNNumber;
-        public string CNNumber { get => _cNNumber; set => Set(ref _cNNumber, value); }
-        private string _sONumber;
-        public string SONumber { get => _sONumber; set => Set(ref _sONumber, value); }
-        private string _lBNumber;
-        public string LBNumber { get => _lBNumber; set => Set(ref _lBNumber, value); }
-        private string _quoteNumber;
-        public string QuoteNumber { get => _quoteNumber; set => Set(ref _quoteNumber, value); }
-        private string _cRNumber;
-        public string CRNumber { get => _cRNumber; set => Set(ref _cRNumber, value); }
+        private long _cNNumber;
+        public long CNNumber { get => _cNNumber; set => Set(ref _cNNumber, value); }
+        private long _sONumber;
+        public long SONumber { get => _sONumber; set => Set(ref _sONumber, value); }
+        private long _lBNumber;
+        public long LBNumber { get => _lBNumber; set => Set(ref _lBNumber, value); }
+        private long _quoteNumber;
+        public long QuoteNumber { get => _quoteNumber; set => Set(ref _quoteNumber, value); }
+        private long _cRNumber;
+        public long CRNumber { get => _cRNumber; set => Set(ref _cRNumber, value); }
         private long _wQNumber;
         public long WQNumber { get => _wQNumber; set => Set(ref _wQNumber, value); }
         private long _pJBNumber;
@@ -3581,10 +3581,10 @@ namespace Palladium.Entities
         public decimal PriceEaInc { get => _priceEaInc; set => Set(ref _priceEaInc, value); }
         private string _taxObj;
         public string TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
-        private int _transactionFieldID;
-        public int TransactionFieldID { get => _transactionFieldID; set => Set(ref _transactionFieldID, value); }
-        private int _ordDADocID;
-        public int OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
+        private Guid _transactionFieldID;
+        public Guid TransactionFieldID { get => _transactionFieldID; set => Set(ref _transactionFieldID, value); }
+        private string _ordDADocID;
+        public string OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
         private string _stockUnit;
         public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private string _salesName;
@@ -3651,8 +3651,8 @@ namespace Palladium.Entities
         public string UnitOfMeasure { get => _unitOfMeasure; set => Set(ref _unitOfMeasure, value); }
         private bool _isDimensionExist;
         public bool IsDimensionExist { get => _isDimensionExist; set => Set(ref _isDimensionExist, value); }
-        private int _containerItemID;
-        public int ContainerItemID { get => _containerItemID; set => Set(ref _containerItemID, value); }
+        private Guid? _containerItemID;
+        public Guid? ContainerItemID { get => _containerItemID; set => Set(ref _containerItemID, value); }
         private string _dimensionList;
         public string DimensionList { get => _dimensionList; set => Set(ref _dimensionList, value); }
         private decimal _origQty;
@@ -3775,10 +3775,10 @@ namespace Palladium.Entities
         public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
         public string Field12 { get => _field12; set => Set(ref _field12, value); }
-        private DateTime? _field13;
-        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
-        private DateTime? _field14;
-        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
+        private DateTime _field13;
+        public DateTime Field13 { get => _field13; set => Set(ref _field13, value); }
+        private DateTime _field14;
+        public DateTime Field14 { get => _field14; set => Set(ref _field14, value); }
         private decimal _discAmt;
         public decimal DiscAmt { get => _discAmt; set => Set(ref _discAmt, value); }
         private decimal _discAmtF;
@@ -3793,8 +3793,8 @@ namespace Palladium.Entities
         public decimal DeliveryCostF { get => _deliveryCostF; set => Set(ref _deliveryCostF, value); }
         private string _ordDocID;
         public string OrdDocID { get => _ordDocID; set => Set(ref _ordDocID, value); }
-        private int _ordDADocID;
-        public int OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
+        private string _ordDADocID;
+        public string OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
         private DateTime? _systemDate;
@@ -3839,8 +3839,8 @@ namespace Palladium.Entities
         public decimal LineTaxAmt { get => _lineTaxAmt; set => Set(ref _lineTaxAmt, value); }
         private decimal _lineTaxAmtF;
         public decimal LineTaxAmtF { get => _lineTaxAmtF; set => Set(ref _lineTaxAmtF, value); }
-        private Guid _containerItemGUID;
-        public Guid ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
+        private Guid? _containerItemGUID;
+        public Guid? ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
         private int _billingMethod;
         public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
         private bool _isDimensionExist;
@@ -3981,8 +3981,8 @@ namespace Palladium.Entities
     {
         private bool _isExpiryDate;
         public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
-        private string _binID;
-        public string BinID { get => _binID; set => Set(ref _binID, value); }
+        private long _binID;
+        public long BinID { get => _binID; set => Set(ref _binID, value); }
         private DateTime? _expiryDate;
         public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private int _serialLotType;
@@ -4095,10 +4095,10 @@ namespace Palladium.Entities
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _discountFormatted;
         public string DiscountFormatted { get => _discountFormatted; set => Set(ref _discountFormatted, value); }
-        private DateTime? _field13;
-        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
-        private DateTime? _field14;
-        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
+        private DateTime _field13;
+        public DateTime Field13 { get => _field13; set => Set(ref _field13, value); }
+        private DateTime _field14;
+        public DateTime Field14 { get => _field14; set => Set(ref _field14, value); }
         private string _eDI;
         public string EDI { get => _eDI; set => Set(ref _eDI, value); }
         private bool _bookmark;
@@ -4123,12 +4123,12 @@ namespace Palladium.Entities
         public string TotalFFormatted { get => _totalFFormatted; set => Set(ref _totalFFormatted, value); }
         private string _subFFormatted;
         public string SubFFormatted { get => _subFFormatted; set => Set(ref _subFFormatted, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private DateTime? _systemDate;
-        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
+        private DateTime _systemDate;
+        public DateTime SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private string _customerNumber;
         public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private decimal _volumetricWeight;

@@ -209,8 +209,8 @@ namespace Palladium.Entities
         public string InvoiceNr { get => _invoiceNr; set => Set(ref _invoiceNr, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private string _fcPrtnF;
-        public string FcPrtnF { get => _fcPrtnF; set => Set(ref _fcPrtnF, value); }
+        private decimal _fcPrtnF;
+        public decimal FcPrtnF { get => _fcPrtnF; set => Set(ref _fcPrtnF, value); }
         private bool _isForeign;
         public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _depositF;
@@ -225,8 +225,8 @@ namespace Palladium.Entities
         public decimal TotalF { get => _totalF; set => Set(ref _totalF, value); }
         private decimal _insuranceRateF;
         public decimal InsuranceRateF { get => _insuranceRateF; set => Set(ref _insuranceRateF, value); }
-        private string _fcLastPrtnF;
-        public string FcLastPrtnF { get => _fcLastPrtnF; set => Set(ref _fcLastPrtnF, value); }
+        private decimal _fcLastPrtnF;
+        public decimal FcLastPrtnF { get => _fcLastPrtnF; set => Set(ref _fcLastPrtnF, value); }
         private decimal _installSaleTaxCode;
         public decimal InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
         private string _currency;
@@ -275,8 +275,8 @@ namespace Palladium.Entities
         public decimal OldQty { get => _oldQty; set => Set(ref _oldQty, value); }
         private int _invSerialTypeID;
         public int InvSerialTypeID { get => _invSerialTypeID; set => Set(ref _invSerialTypeID, value); }
-        private bool _pickingBin;
-        public bool PickingBin { get => _pickingBin; set => Set(ref _pickingBin, value); }
+        private long _pickingBin;
+        public long PickingBin { get => _pickingBin; set => Set(ref _pickingBin, value); }
         private int _serialLotType;
         public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isDimensionExist;
@@ -303,8 +303,8 @@ namespace Palladium.Entities
         public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isDimensionExists;
         public bool IsDimensionExists { get => _isDimensionExists; set => Set(ref _isDimensionExists, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private long _binId;
+        public long BinId { get => _binId; set => Set(ref _binId, value); }
         private string _dimension;
         public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
         private DateTime? _expiryDate;
@@ -349,8 +349,8 @@ namespace Palladium.Entities
         public bool IsCleared { get => _isCleared; set => Set(ref _isCleared, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private DateTime? _systemDate;
-        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
+        private DateTime _systemDate;
+        public DateTime SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
     }
 
     public partial class PickTicketsPartialEntity : BaseEntity

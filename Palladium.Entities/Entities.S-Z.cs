@@ -201,8 +201,8 @@ namespace Palladium.Entities
         public string CycName { get => _cycName; set => Set(ref _cycName, value); }
         private string _reference;
         public string Reference { get => _reference; set => Set(ref _reference, value); }
-        private DateTime _lastProcDate;
-        public DateTime LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
+        private DateTime? _lastProcDate;
+        public DateTime? LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
     }
 
     public partial class SalesDocInfoEntity : BaseEntity
@@ -301,8 +301,8 @@ namespace Palladium.Entities
         public decimal Discount { get => _discount; set => Set(ref _discount, value); }
         private List<SerialNumberEntity> _userData;
         public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private dynamic _binId;
+        public dynamic BinId { get => _binId; set => Set(ref _binId, value); }
         private decimal _marginPercentage;
         public decimal MarginPercentage { get => _marginPercentage; set => Set(ref _marginPercentage, value); }
         private string _serialOrLot;
@@ -349,8 +349,8 @@ namespace Palladium.Entities
         public string Extended { get => _extended; set => Set(ref _extended, value); }
         private decimal _openQty;
         public decimal OpenQty { get => _openQty; set => Set(ref _openQty, value); }
-        private Guid _containerItemGUID;
-        public Guid ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
+        private Guid? _containerItemGUID;
+        public Guid? ContainerItemGUID { get => _containerItemGUID; set => Set(ref _containerItemGUID, value); }
         private string _dimensionProfile;
         public string DimensionProfile { get => _dimensionProfile; set => Set(ref _dimensionProfile, value); }
         private decimal _sOQtyRemain;
@@ -385,8 +385,8 @@ namespace Palladium.Entities
         public string Line11 { get => _line11; set => Set(ref _line11, value); }
         private string _line12;
         public string Line12 { get => _line12; set => Set(ref _line12, value); }
-        private int _imageCount;
-        public int ImageCount { get => _imageCount; set => Set(ref _imageCount, value); }
+        private decimal _imageCount;
+        public decimal ImageCount { get => _imageCount; set => Set(ref _imageCount, value); }
         private decimal _sellQty;
         public decimal SellQty { get => _sellQty; set => Set(ref _sellQty, value); }
         private string _inv1;
@@ -487,8 +487,8 @@ namespace Palladium.Entities
         public decimal ManualTaxValue2 { get => _manualTaxValue2; set => Set(ref _manualTaxValue2, value); }
         private decimal _manualTaxValue3;
         public decimal ManualTaxValue3 { get => _manualTaxValue3; set => Set(ref _manualTaxValue3, value); }
-        private int _upsellItemGuid;
-        public int UpsellItemGuid { get => _upsellItemGuid; set => Set(ref _upsellItemGuid, value); }
+        private Guid _upsellItemGuid;
+        public Guid UpsellItemGuid { get => _upsellItemGuid; set => Set(ref _upsellItemGuid, value); }
         private int _invItemID;
         public int InvItemID { get => _invItemID; set => Set(ref _invItemID, value); }
         private decimal _quotedQty;
@@ -751,8 +751,8 @@ namespace Palladium.Entities
         public bool IsSalesFreehandQuotes { get => _isSalesFreehandQuotes; set => Set(ref _isSalesFreehandQuotes, value); }
         private bool _taxNotSetup;
         public bool TaxNotSetup { get => _taxNotSetup; set => Set(ref _taxNotSetup, value); }
-        private string _cookie;
-        public string Cookie { get => _cookie; set => Set(ref _cookie, value); }
+        private System.Net.CookieContainer _cookie;
+        public System.Net.CookieContainer Cookie { get => _cookie; set => Set(ref _cookie, value); }
         private string _existingDANumber;
         public string ExistingDANumber { get => _existingDANumber; set => Set(ref _existingDANumber, value); }
         private bool _isBookMarkChkVisible;
@@ -763,8 +763,8 @@ namespace Palladium.Entities
         public List<AutoCompleteEntity> AutoCompleteEntity { get => _autoCompleteEntity; set => Set(ref _autoCompleteEntity, value); }
         private string _additionalInfo;
         public string AdditionalInfo { get => _additionalInfo; set => Set(ref _additionalInfo, value); }
-        private string _selectedStatusType;
-        public string SelectedStatusType { get => _selectedStatusType; set => Set(ref _selectedStatusType, value); }
+        private StatusTypesEntity _selectedStatusType = new StatusTypesEntity();
+        public StatusTypesEntity SelectedStatusType { get => _selectedStatusType; set => Set(ref _selectedStatusType, value); }
         private bool _isDeliveryMethodVisible;
         public bool IsDeliveryMethodVisible { get => _isDeliveryMethodVisible; set => Set(ref _isDeliveryMethodVisible, value); }
         private string _selectedDeliveryMethod;
@@ -817,8 +817,8 @@ namespace Palladium.Entities
         public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _existingSOSQNumber;
         public string ExistingSOSQNumber { get => _existingSOSQNumber; set => Set(ref _existingSOSQNumber, value); }
-        private string _paymentPlanTenderTypeEntities;
-        public string PaymentPlanTenderTypeEntities { get => _paymentPlanTenderTypeEntities; set => Set(ref _paymentPlanTenderTypeEntities, value); }
+        private List<TenderTypesEntity> _paymentPlanTenderTypeEntities;
+        public List<TenderTypesEntity> PaymentPlanTenderTypeEntities { get => _paymentPlanTenderTypeEntities; set => Set(ref _paymentPlanTenderTypeEntities, value); }
         private decimal _paymentPlanChangeAmount;
         public decimal PaymentPlanChangeAmount { get => _paymentPlanChangeAmount; set => Set(ref _paymentPlanChangeAmount, value); }
         private bool _isQuoteToInvoice;
@@ -829,8 +829,8 @@ namespace Palladium.Entities
         public string CurrentUserRCNumber { get => _currentUserRCNumber; set => Set(ref _currentUserRCNumber, value); }
         private bool _isAutoApplyCreditNotes;
         public bool IsAutoApplyCreditNotes { get => _isAutoApplyCreditNotes; set => Set(ref _isAutoApplyCreditNotes, value); }
-        private decimal _optionalFieldsValue;
-        public decimal OptionalFieldsValue { get => _optionalFieldsValue; set => Set(ref _optionalFieldsValue, value); }
+        private List<AutoCompleteEntity> _optionalFieldsValue;
+        public List<AutoCompleteEntity> OptionalFieldsValue { get => _optionalFieldsValue; set => Set(ref _optionalFieldsValue, value); }
         private Guid _profitCenterUID;
         public Guid ProfitCenterUID { get => _profitCenterUID; set => Set(ref _profitCenterUID, value); }
         private decimal _matrixSubTotal;
@@ -847,10 +847,10 @@ namespace Palladium.Entities
         public ReceiptsHelper ReceiptsHelper { get => _receiptsHelper; set => Set(ref _receiptsHelper, value); }
         private bool _pL_VoucherIntegrationDisabled;
         public bool PL_VoucherIntegrationDisabled { get => _pL_VoucherIntegrationDisabled; set => Set(ref _pL_VoucherIntegrationDisabled, value); }
-        private string _gLHelper;
-        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
-        private string _serialNumberAdjusts;
-        public string SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
+        private GLEntryHelperEntity _gLHelper;
+        public GLEntryHelperEntity GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
+        private List<SerialNumberAdjustEntity> _serialNumberAdjusts;
+        public List<SerialNumberAdjustEntity> SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
         private bool _isSoToInvoice;
         public bool IsSoToInvoice { get => _isSoToInvoice; set => Set(ref _isSoToInvoice, value); }
         private string _existingSoNumber;
@@ -875,14 +875,14 @@ namespace Palladium.Entities
         public bool IsCreditBtnSelected { get => _isCreditBtnSelected; set => Set(ref _isCreditBtnSelected, value); }
         private string _origDocNumber;
         public string OrigDocNumber { get => _origDocNumber; set => Set(ref _origDocNumber, value); }
-        private string _provider;
-        public string Provider { get => _provider; set => Set(ref _provider, value); }
-        private string _airInfo;
-        public string AirInfo { get => _airInfo; set => Set(ref _airInfo, value); }
+        private int _provider;
+        public int Provider { get => _provider; set => Set(ref _provider, value); }
+        private CoOptEntity _airInfo;
+        public CoOptEntity AirInfo { get => _airInfo; set => Set(ref _airInfo, value); }
         private bool _isAdjustingInv;
         public bool IsAdjustingInv { get => _isAdjustingInv; set => Set(ref _isAdjustingInv, value); }
-        private string _invoiceData;
-        public string InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
+        private InvoiceDocEntity _invoiceData;
+        public InvoiceDocEntity InvoiceData { get => _invoiceData; set => Set(ref _invoiceData, value); }
         private bool _isSplitPmtUsed;
         public bool IsSplitPmtUsed { get => _isSplitPmtUsed; set => Set(ref _isSplitPmtUsed, value); }
         private string _accountNumber;
@@ -901,8 +901,8 @@ namespace Palladium.Entities
         public bool IsMultipleSOSQ { get => _isMultipleSOSQ; set => Set(ref _isMultipleSOSQ, value); }
         private string _soNumberInv;
         public string SoNumberInv { get => _soNumberInv; set => Set(ref _soNumberInv, value); }
-        private string _selectedPaymentIndex;
-        public string SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
+        private int _selectedPaymentIndex;
+        public int SelectedPaymentIndex { get => _selectedPaymentIndex; set => Set(ref _selectedPaymentIndex, value); }
         private string _selectedPayment;
         public string SelectedPayment { get => _selectedPayment; set => Set(ref _selectedPayment, value); }
         private bool _isConvertingDA;
@@ -913,8 +913,8 @@ namespace Palladium.Entities
         public bool IsActivateERPIntegration { get => _isActivateERPIntegration; set => Set(ref _isActivateERPIntegration, value); }
         private string _rEName;
         public string REName { get => _rEName; set => Set(ref _rEName, value); }
-        private string _deleteSOLinesToBeCancelledList;
-        public string DeleteSOLinesToBeCancelledList { get => _deleteSOLinesToBeCancelledList; set => Set(ref _deleteSOLinesToBeCancelledList, value); }
+        private List<int> _deleteSOLinesToBeCancelledList;
+        public List<int> DeleteSOLinesToBeCancelledList { get => _deleteSOLinesToBeCancelledList; set => Set(ref _deleteSOLinesToBeCancelledList, value); }
         private DateTime _dueDate;
         public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private bool _isMultipleDA;
@@ -923,16 +923,16 @@ namespace Palladium.Entities
         public bool IsProfitCenterAutoAssign { get => _isProfitCenterAutoAssign; set => Set(ref _isProfitCenterAutoAssign, value); }
         private decimal _orderTotalNonAccountPaymentPlanDeposit;
         public decimal OrderTotalNonAccountPaymentPlanDeposit { get => _orderTotalNonAccountPaymentPlanDeposit; set => Set(ref _orderTotalNonAccountPaymentPlanDeposit, value); }
-        private string _selectedDepartmentIndex;
-        public string SelectedDepartmentIndex { get => _selectedDepartmentIndex; set => Set(ref _selectedDepartmentIndex, value); }
-        private ObservableCollection<InvExtBinEntity> _listInvBinExtRowid;
-        public ObservableCollection<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
+        private int _selectedDepartmentIndex;
+        public int SelectedDepartmentIndex { get => _selectedDepartmentIndex; set => Set(ref _selectedDepartmentIndex, value); }
+        private List<InvExtBinEntity> _listInvBinExtRowid;
+        public List<InvExtBinEntity> ListInvBinExtRowid { get => _listInvBinExtRowid; set => Set(ref _listInvBinExtRowid, value); }
         private decimal _matrixTotal;
         public decimal MatrixTotal { get => _matrixTotal; set => Set(ref _matrixTotal, value); }
         private decimal _subTotalTemp;
         public decimal SubTotalTemp { get => _subTotalTemp; set => Set(ref _subTotalTemp, value); }
-        private bool _isApplyDiscount;
-        public bool IsApplyDiscount { get => _isApplyDiscount; set => Set(ref _isApplyDiscount, value); }
+        private Func<bool> _isApplyDiscount;
+        public Func<bool> IsApplyDiscount { get => _isApplyDiscount; set => Set(ref _isApplyDiscount, value); }
         private decimal _discountTempPerc;
         public decimal DiscountTempPerc { get => _discountTempPerc; set => Set(ref _discountTempPerc, value); }
         private string _recNum;
@@ -987,8 +987,8 @@ namespace Palladium.Entities
         public string BackOrderReasonCode { get => _backOrderReasonCode; set => Set(ref _backOrderReasonCode, value); }
         private bool _isPartialBackordersAllowed;
         public bool IsPartialBackordersAllowed { get => _isPartialBackordersAllowed; set => Set(ref _isPartialBackordersAllowed, value); }
-        private string _sOClear;
-        public string SOClear { get => _sOClear; set => Set(ref _sOClear, value); }
+        private SOConvert _sOClear;
+        public SOConvert SOClear { get => _sOClear; set => Set(ref _sOClear, value); }
         private bool _isDTLinesChanged;
         public bool IsDTLinesChanged { get => _isDTLinesChanged; set => Set(ref _isDTLinesChanged, value); }
         private int _centersRemoved;
@@ -1065,10 +1065,10 @@ namespace Palladium.Entities
         public List<string> DepartmentList { get => _departmentList; set => Set(ref _departmentList, value); }
         private decimal _totalMarginPercentage;
         public decimal TotalMarginPercentage { get => _totalMarginPercentage; set => Set(ref _totalMarginPercentage, value); }
-        private string _taxCode;
-        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
-        private string _customerExemptions;
-        public string CustomerExemptions { get => _customerExemptions; set => Set(ref _customerExemptions, value); }
+        private NorreLio.Palladium.Common.Tax.clTaxCodes _taxCode;
+        public NorreLio.Palladium.Common.Tax.clTaxCodes TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
+        private NorreLio.Palladium.Common.Tax.clTaxExemptions _customerExemptions;
+        public NorreLio.Palladium.Common.Tax.clTaxExemptions CustomerExemptions { get => _customerExemptions; set => Set(ref _customerExemptions, value); }
         private string _recordTag;
         public string RecordTag { get => _recordTag; set => Set(ref _recordTag, value); }
         private decimal _matrixVAT;
@@ -1287,8 +1287,8 @@ namespace Palladium.Entities
     {
         private string _salesName;
         public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
-        private byte _imgTaxObj;
-        public byte imgTaxObj { get => _imgTaxObj; set => Set(ref _imgTaxObj, value); }
+        private byte[] _imgTaxObj;
+        public byte[] imgTaxObj { get => _imgTaxObj; set => Set(ref _imgTaxObj, value); }
         private decimal _qty;
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private decimal _priceEaInc;
@@ -1391,8 +1391,8 @@ namespace Palladium.Entities
         public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private DateTime _lastProcDate;
-        public DateTime LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
+        private DateTime? _lastProcDate;
+        public DateTime? LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
         private string _accountNumber;
         public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private decimal _quantity;
@@ -1473,16 +1473,16 @@ namespace Palladium.Entities
         public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private string _unit;
         public string Unit { get => _unit; set => Set(ref _unit, value); }
-        private string _paidByCode;
-        public string PaidByCode { get => _paidByCode; set => Set(ref _paidByCode, value); }
+        private int _paidByCode;
+        public int PaidByCode { get => _paidByCode; set => Set(ref _paidByCode, value); }
     }
 
     public partial class SalesRetrieveCatSettingsEntity : BaseEntity
     {
         private string _installSaleFC;
         public string InstallSaleFC { get => _installSaleFC; set => Set(ref _installSaleFC, value); }
-        private decimal _installSaleTaxCode;
-        public decimal InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
+        private string _installSaleTaxCode;
+        public string InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
         private decimal _iSDefDep;
         public decimal ISDefDep { get => _iSDefDep; set => Set(ref _iSDefDep, value); }
         private decimal _iSDefIns;
@@ -1562,8 +1562,8 @@ namespace Palladium.Entities
         public bool IsDimensionExists { get => _isDimensionExists; set => Set(ref _isDimensionExists, value); }
         private string _dimension;
         public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
-        private string _binID;
-        public string BinID { get => _binID; set => Set(ref _binID, value); }
+        private long _binID;
+        public long BinID { get => _binID; set => Set(ref _binID, value); }
         private string _bin;
         public string Bin { get => _bin; set => Set(ref _bin, value); }
         private DateTime? _expiryDate;
@@ -1598,8 +1598,8 @@ namespace Palladium.Entities
         public string Bin { get => _bin; set => Set(ref _bin, value); }
         private string _unit;
         public string Unit { get => _unit; set => Set(ref _unit, value); }
-        private DateTime _oldExpiryDate;
-        public DateTime OldExpiryDate { get => _oldExpiryDate; set => Set(ref _oldExpiryDate, value); }
+        private DateTime? _oldExpiryDate;
+        public DateTime? OldExpiryDate { get => _oldExpiryDate; set => Set(ref _oldExpiryDate, value); }
         private string _lastDoc;
         public string LastDoc { get => _lastDoc; set => Set(ref _lastDoc, value); }
         private string _dimension;
@@ -2516,8 +2516,8 @@ namespace Palladium.Entities
         public string CreditRequestDocId { get => _creditRequestDocId; set => Set(ref _creditRequestDocId, value); }
         private string _creditRequestRefId;
         public string CreditRequestRefId { get => _creditRequestRefId; set => Set(ref _creditRequestRefId, value); }
-        private int _creditNoteDocId;
-        public int CreditNoteDocId { get => _creditNoteDocId; set => Set(ref _creditNoteDocId, value); }
+        private string _creditNoteDocId;
+        public string CreditNoteDocId { get => _creditNoteDocId; set => Set(ref _creditNoteDocId, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
         private decimal _subTotal;
@@ -3770,14 +3770,14 @@ namespace Palladium.Entities
 
     public partial class WHOrdersEntity : BaseEntity
     {
-        private int _quantityOnDocument;
-        public int QuantityOnDocument { get => _quantityOnDocument; set => Set(ref _quantityOnDocument, value); }
+        private decimal _quantityOnDocument;
+        public decimal QuantityOnDocument { get => _quantityOnDocument; set => Set(ref _quantityOnDocument, value); }
         private decimal _tatalQuantity;
         public decimal TatalQuantity { get => _tatalQuantity; set => Set(ref _tatalQuantity, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _difference;
-        public string Difference { get => _difference; set => Set(ref _difference, value); }
+        private decimal _difference;
+        public decimal Difference { get => _difference; set => Set(ref _difference, value); }
     }
 
     public partial class WSInvoiceDocEntity : BaseEntity

@@ -97,7 +97,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public IEnumerable<InvoiceDocDimensionsEntity> GetDimensionList(string docNumber)
         {
-            return Query<InvoiceDocDimensionsEntity>("SELECT strInvDocID AS InvDocID, intDocLineNo AS DocLineNo, intDimLineNo AS DimLineNo, CAST(intDimColNo AS nvarchar(10)) AS DimColNo, CAST(decValue AS nvarchar(50)) AS Value, strDimColHeading AS DimColHeading, ISNULL(bitVisible, 0) AS IsVisible, ISNULL(bitAllowEditing, 0) AS IsAllowEditing " +
+            return Query<InvoiceDocDimensionsEntity>("SELECT strInvDocID AS InvDocID, intDocLineNo AS DocLineNo, intDimLineNo AS DimLineNo, intDimColNo AS DimColNo, decValue AS Value, strDimColHeading AS DimColHeading, ISNULL(bitVisible, 0) AS IsVisible, ISNULL(bitAllowEditing, 0) AS IsAllowEditing " +
                 "FROM tblInvoiceDocDimensions WHERE strInvDocID = @SQDoc ORDER BY intDocLineNo, intDimLineNo, intDimColNo", new { SQDoc = docNumber });
         }
 
@@ -429,7 +429,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                 }
                 foreach (var dim in set.InvoiceDocDimensionsEntities ?? new List<InvoiceDocDimensionsEntity>())
                     db.Execute("INSERT INTO tblInvoiceDocDimensions (strInvDocID, intDocLineNo, intDimLineNo, intDimColNo, decValue, strDimColHeading, bitVisible, bitAllowEditing) VALUES (@SQDoc, @SQLine, @SQDimLine, @SQCol, @SQValue, @SQHeading, @SQVisible, @SQEdit)",
-                        new { SQDoc = dim.InvDocID, SQLine = dim.DocLineNo, SQDimLine = dim.DimLineNo, SQCol = int.TryParse(dim.DimColNo, out int c) ? c : 0, SQValue = decimal.TryParse(dim.Value, out decimal v) ? v : 0m, SQHeading = dim.DimColHeading, SQVisible = dim.IsVisible, SQEdit = dim.IsAllowEditing });
+                        new { SQDoc = dim.InvDocID, SQLine = dim.DocLineNo, SQDimLine = dim.DimLineNo, SQCol = dim.DimColNo, SQValue = dim.Value, SQHeading = dim.DimColHeading, SQVisible = dim.IsVisible, SQEdit = dim.IsAllowEditing });
                 db.Commit();
             }
             return Success;
@@ -543,7 +543,7 @@ namespace Palladium.BusinessService.AccountsReceivable
         public DeliveryCostHelperEntity CalcDeliveryCost(string selectedDeliveryMethod, object salesEntities, string custName, string locationName, decimal weight, decimal volumetric, IEnumerable<DeliveryCostsEntity> deliveryCostList)
         {
             decimal mass = Math.Max(weight, volumetric);
-            var rate = GetDeliveryMethodRateBilling(selectedDeliveryMethod).FirstOrDefault(r => mass >= r.From && (string.IsNullOrEmpty(r.To) || !decimal.TryParse(r.To, out decimal to) || mass <= to));
+            var rate = GetDeliveryMethodRateBilling(selectedDeliveryMethod).FirstOrDefault(r => mass >= r.From && (r.To == 0 || mass <= r.To));
             if (rate == null) return new DeliveryCostHelperEntity();
             decimal cost = Math.Max(rate.Amount, rate.MinCharge);
             decimal taxRate = Scalar<decimal>("SELECT ISNULL(SUM(decRate), 0) FROM tblTaxCodeExt WHERE strTaxCode = @SQCode", new { SQCode = rate.TaxCode ?? "" });

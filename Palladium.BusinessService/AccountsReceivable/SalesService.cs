@@ -120,7 +120,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                 new { SQDoc = sales.DocumentNumber, SQCust = sales.CustName, SQDate = sales.JournalDate ?? DateTime.Today, SQRequired = sales.Required, SQReference = sales.Reference, SQUser = sales.UserName, SQType = OrderDocType(type),
                     SQLayby = type == ARSalesType.Layby || type == ARSalesType.LayBy, SQSub = sales.SubTotal, SQVAT = sales.VAT, SQTotal = sales.Total, SQDiscPerc = sales.DiscountPercentage, SQDisc = sales.DiscountAmount,
                     SQCurrency = string.IsNullOrEmpty(sales.CustomerCurrencyCode) ? sales.PL_HomeCurrencyCode : sales.CustomerCurrencyCode, SQForeign = sales.IsForeign, SQExchange = sales.ExchangeValue == 0 ? 1 : sales.ExchangeValue,
-                    SQSalesName = sales.SelectedSalesPerson, SQTerm = sales.Term, SQSoldTo = sales.SoldTo, SQShipTo = sales.ShipTo, SQNotes = sales.Notes, SQAddInfo = sales.AdditionalInfo, SQStatus = sales.SelectedStatusType,
+                    SQSalesName = sales.SelectedSalesPerson, SQTerm = sales.Term, SQSoldTo = sales.SoldTo, SQShipTo = sales.ShipTo, SQNotes = sales.Notes, SQAddInfo = sales.AdditionalInfo, SQStatus = sales.SelectedStatusType?.StatusTypeCode,
                     SQDelMethod = sales.SelectedDeliveryMethod, SQDelCost = sales.DeliveryCost, SQDue = sales.DueDate });
             int number = 0;
             foreach (var line in Lines(sales))
@@ -204,7 +204,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                 new { SQDoc = sales.DocumentNumber, SQJournal = journalId, SQDate = date, SQRequired = sales.Required, SQUser = sales.UserName, SQCust = sales.CustName, SQSoldTo = sales.SoldTo, SQShipTo = sales.ShipTo, SQReference = sales.Reference,
                     SQSub = Home(sales.SubTotal), SQVAT = Home(sales.VAT), SQTotal = Math.Abs(total), SQDiscPerc = sales.DiscountPercentage, SQDisc = Home(sales.DiscountAmount), SQNotes = sales.Notes, SQSalesName = sales.SelectedSalesPerson, SQAddInfo = sales.AdditionalInfo,
                     SQCurrency = string.IsNullOrEmpty(sales.CustomerCurrencyCode) ? sales.PL_HomeCurrencyCode : sales.CustomerCurrencyCode, SQForeign = sales.IsForeign, SQExchange = rate, SQSubF = sales.IsForeign ? sales.SubTotal : 0, SQVATF = sales.IsForeign ? sales.VAT : 0,
-                    SQTotalF = sales.IsForeign ? sales.Total : 0, SQTerm = sales.Term, SQDept = dept == 0 ? (int?)null : dept, SQOrder = sales.ExistingSoNumber, SQStatus = sales.SelectedStatusType, SQReason = sales.CNReason, SQPaidBy = sales.SelectedPayment,
+                    SQTotalF = sales.IsForeign ? sales.Total : 0, SQTerm = sales.Term, SQDept = dept == 0 ? (int?)null : dept, SQOrder = sales.ExistingSoNumber, SQStatus = sales.SelectedStatusType?.StatusTypeCode, SQReason = sales.CNReason, SQPaidBy = sales.SelectedPayment,
                     SQDelMethod = sales.SelectedDeliveryMethod, SQDelCost = sales.DeliveryCost, SQWeight = sales.TotalWeight });
 
             long trans = db.Scalar<long>("SELECT ISNULL(MAX(lngCustTrID), 0) + 1 FROM tblCustTrans");

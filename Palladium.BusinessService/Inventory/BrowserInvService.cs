@@ -101,11 +101,11 @@ namespace Palladium.BusinessService.Inventory
             return new List<InvProfitInfoTabCustomEntity> { new InvProfitInfoTabCustomEntity { GrossProfitPercentage = sold == 0 ? 0 : Math.Round((sold - cost) / sold * 10000, 2) } };
         }
 
-        /// <summary>The item's sales targets by period (tblInvSalesTargets).</summary>
+        /// <summary>The item's sales targets by period (tblInvT).</summary>
         public IEnumerable<InvTargetsTabCustomEntity> GetTargetsInfoForBrowserInv(string partNumber)
         {
             return Query<InvTargetsTabCustomEntity>("SELECT decPeriod1 AS Period1, decPeriod2 AS Period2, decPeriod3 AS Period3, decPeriod4 AS Period4, decPeriod5 AS Period5, decPeriod6 AS Period6, decPeriod7 AS Period7, decPeriod8 AS Period8, " +
-                "decPeriod9 AS Period9, decPeriod10 AS Period10, decPeriod11 AS Period11, decPeriod12 AS Period12 FROM tblInvSalesTargets WHERE strPartNumber = @SQPart", new { SQPart = partNumber });
+                "decPeriod9 AS Period9, decPeriod10 AS Period10, decPeriod11 AS Period11, decPeriod12 AS Period12 FROM tblInvT WHERE strPartNumber = @SQPart", new { SQPart = partNumber });
         }
 
         /// <summary>The bills of materials the item is a component of.</summary>

@@ -200,7 +200,7 @@ namespace Palladium.BusinessService.PointOfSale
             var drawer = GetPOSDrawers().FirstOrDefault(d => d.DrawerName == drawerName);
             if (drawer == null) return null;
             var tenders = GetPOSDrsSplitPmtData(drawerName).ToList();
-            drawer.TotalSales = tenders.Sum(t => t.decTotal).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture);
+            drawer.TotalSales = tenders.Sum(t => t.decTotal);
             drawer.TotalDrops = Scalar<decimal>("SELECT ISNULL(SUM(decAmount), 0) FROM tblPOSDrsDrop WHERE uidSessionID = @SQSession", new { SQSession = drawer.SessionID });
             drawer.CashBal = tenders.Where(t => t.IsCash).Sum(t => t.DrawerAmount);
             return drawer;

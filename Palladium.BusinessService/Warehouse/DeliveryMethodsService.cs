@@ -78,7 +78,7 @@ namespace Palladium.BusinessService.Warehouse
                     new { strPartNumber = rate.PartNumber, strDelMethodCode = code, intBillingMethod = rate.BillingMethods, strTaxCode = rate.TaxCode, decMinCharge = rate.MinCharge, intDeliveryRateType = rate.DeliveryRateType, intDelMethodRateService = id });
                 foreach (var b in (bands ?? new List<DeliveryMethodRateBillingEntity>()).Where(b => b.DelMethodRateService == rate.DelMethodRateService))
                     db.Execute("INSERT INTO tblDeliveryMethodRateBilling (intDeliveryMethodRateBilling, intDelMethodRateService, decFrom, decTo, decAmount) VALUES (@intDeliveryMethodRateBilling, @intDelMethodRateService, @decFrom, @decTo, @decAmount)",
-                        new { intDeliveryMethodRateBilling = ++band, intDelMethodRateService = id, decFrom = b.From, decTo = decimal.TryParse(b.To, System.Globalization.NumberStyles.Any, System.Globalization.CultureInfo.InvariantCulture, out decimal to) ? to : 0m, decAmount = b.Amount });
+                        new { intDeliveryMethodRateBilling = ++band, intDelMethodRateService = id, decFrom = b.From, decTo = b.To, decAmount = b.Amount });
             }
         }
     }

@@ -32,7 +32,7 @@ namespace Palladium.BusinessService.Warehouse
         {
             return Query<PickTicketsDTEntity>("SELECT D.strPkTkDocID, D.intLineNo, D.strPartNumber, D.strLocation, D.decQty AS Quantity, " + (isLoadDocumentForConversion ? "D.decQty" : "D.decQtyPicked") + " AS QuantityPicked, D.decQtyPicked AS OldQty, D.strUnit, D.strBinLoc AS Bin, " +
                 "ISNULL(I.bitInvSerialType, 0) AS IsInventorySerialType, ISNULL(S.intType, 0) AS SerialLotType, ISNULL(S.bitDimensionExist, 0) AS IsDimensionExist, ISNULL(S.bitMethod, 0) AS IsMethod, ISNULL(I.decSellFromStock, 0) AS SellFromStock, I.intType AS Type, " +
-                "CASE WHEN B.lngId IS NULL THEN 0 ELSE 1 END AS PickingBin, CAST(B.lngId AS nvarchar(20)) AS BinId, B.strBinCode AS BinCode, D.intLineNo AS RowId " +
+                "ISNULL(B.lngId, 0) AS PickingBin, CAST(B.lngId AS nvarchar(20)) AS BinId, B.strBinCode AS BinCode, D.intLineNo AS RowId " +
                 "FROM tblPickTicketsDT D LEFT JOIN tblInv I ON I.strPartNumber = D.strPartNumber LEFT JOIN tblInvSerialTypes S ON S.strInvSerialType = I.strInvSerialType " +
                 "LEFT JOIN tblInvLocBin B ON B.lngId = (SELECT MIN(lngId) FROM tblInvLocBin WHERE strLocName = D.strLocation AND bitPickingBin = 1 AND bitInactive = 0) " +
                 "WHERE D.strPkTkDocID = @SQDocNumber ORDER BY D.intLineNo", new { SQDocNumber = pickTicketsDocId });
@@ -93,7 +93,7 @@ namespace Palladium.BusinessService.Warehouse
                 foreach (var serial in serialNumberAdjust ?? new List<SerialNumberAdjustEntity>())
                 {
                     db.Execute("INSERT INTO tblPickTicketsDTSerial (strPkTkDocID, intLineNo, strSerialNumber, decQty, strUnit, bitExpiryDate, dteExpiryDate, intSerialLotType, lngBinID) VALUES (@SQDocID, @SQintLineNo, @SQstrSerialNumber, @SQdecQty, @SQstrUnit, @SQbitExpiryDate, @SQdteExpiryDate, @SQintSerialLotType, @SQlngBinID)",
-                        new { SQDocID = documentNumber, SQintLineNo = serial.LineNumber, SQstrSerialNumber = serial.SerialNumber, SQdecQty = serial.Quantity, SQstrUnit = serial.Unit, SQbitExpiryDate = serial.IsExpiryDateExists, SQdteExpiryDate = serial.ExpiryDate, SQintSerialLotType = serial.SerialLotType, SQlngBinID = long.TryParse(serial.BinID, out long binId) ? (object)binId : null });
+                        new { SQDocID = documentNumber, SQintLineNo = serial.LineNumber, SQstrSerialNumber = serial.SerialNumber, SQdecQty = serial.Quantity, SQstrUnit = serial.Unit, SQbitExpiryDate = serial.IsExpiryDateExists, SQdteExpiryDate = serial.ExpiryDate, SQintSerialLotType = serial.SerialLotType, SQlngBinID = serial.BinID != 0 ? (object)serial.BinID : null });
                 }
                 if (!string.IsNullOrEmpty(tempGuid) && tempGuid != documentNumber)
                     db.Execute("UPDATE tblDocuments SET strDocumentNumber = @SQDocID WHERE strDocumentNumber = @SQTemp", new { SQDocID = documentNumber, SQTemp = tempGuid });

@@ -209,6 +209,9 @@ namespace Palladium.Common.Enums
         InvoiceSales = 168,
         Credit_Request = 169,
         Adjust = 170,
+        INVOICE = 0,
+        ChangeOrder = 171,
+        CreditConverted = 172,
     }
 
     public enum ARSalesTypeCRM
@@ -2190,6 +2193,7 @@ namespace Palladium.Common.Enums
         WSInvoice = 107,
         WSJobCard = 108,
         WSQuote = 109,
+        INVOICE = 0,
     }
 
     public enum Warning

@@ -69,8 +69,8 @@ namespace Palladium.Entities.AccountsReceivable
         public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _locationName;
         public string LocationName { get => _locationName; set => Set(ref _locationName, value); }
-        private Guid _idGuid;
-        public Guid IdGuid { get => _idGuid; set => Set(ref _idGuid, value); }
+        private Guid? _idGuid;
+        public Guid? IdGuid { get => _idGuid; set => Set(ref _idGuid, value); }
         private string _locationDesc;
         public string LocationDesc { get => _locationDesc; set => Set(ref _locationDesc, value); }
         private string _description;
@@ -85,12 +85,12 @@ namespace Palladium.Entities.AccountsReceivable
 
     public partial class OrderDocDADTBinEntity : BaseEntity
     {
-        private int _ordDADocID;
-        public int OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
+        private string _ordDADocID;
+        public string OrdDADocID { get => _ordDADocID; set => Set(ref _ordDADocID, value); }
         private int _lineNo;
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
-        private string _binID;
-        public string BinID { get => _binID; set => Set(ref _binID, value); }
+        private long _binID;
+        public long BinID { get => _binID; set => Set(ref _binID, value); }
         private decimal _qty;
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
     }
@@ -117,8 +117,8 @@ namespace Palladium.Entities.AccountsReceivable
         public bool IsDimensionExist { get => _isDimensionExist; set => Set(ref _isDimensionExist, value); }
         private string _dimension;
         public string Dimension { get => _dimension; set => Set(ref _dimension, value); }
-        private string _binID;
-        public string BinID { get => _binID; set => Set(ref _binID, value); }
+        private long _binID;
+        public long BinID { get => _binID; set => Set(ref _binID, value); }
         private string _binCode;
         public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
     }

@@ -39,10 +39,10 @@ namespace Palladium.Entities.CommonEntity
         public decimal Weight { get => _weight; set => Set(ref _weight, value); }
         private decimal _volumetric;
         public decimal Volumetric { get => _volumetric; set => Set(ref _volumetric, value); }
-        private ObservableCollection<DeliveryCostsEntity> _deliveryCostList;
-        public ObservableCollection<DeliveryCostsEntity> DeliveryCostList { get => _deliveryCostList; set => Set(ref _deliveryCostList, value); }
-        private string _salesEntities;
-        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
+        private List<DeliveryCostsEntity> _deliveryCostList;
+        public List<DeliveryCostsEntity> DeliveryCostList { get => _deliveryCostList; set => Set(ref _deliveryCostList, value); }
+        private List<SalesEntity> _salesEntities;
+        public List<SalesEntity> SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private string _freehandEntities;
         public string FreehandEntities { get => _freehandEntities; set => Set(ref _freehandEntities, value); }
         private string _customerExemptions;
@@ -425,8 +425,8 @@ namespace Palladium.Entities.CommonEntity
         public EFDInvoiceEntity EFDInvoiceData { get => _eFDInvoiceData; set => Set(ref _eFDInvoiceData, value); }
         private TenderTypesEntity _selectedTenderType;
         public TenderTypesEntity SelectedTenderType { get => _selectedTenderType; set => Set(ref _selectedTenderType, value); }
-        private string _salesEntities;
-        public string SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
+        private ObservableCollection<SalesEntity> _salesEntities;
+        public ObservableCollection<SalesEntity> SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
         private string _customer;
         public string Customer { get => _customer; set => Set(ref _customer, value); }
         private bool _isForeignCustomer;
@@ -449,8 +449,8 @@ namespace Palladium.Entities.CommonEntity
         public string ReturnsInvoiceNo { get => _returnsInvoiceNo; set => Set(ref _returnsInvoiceNo, value); }
         private string _cNReason;
         public string CNReason { get => _cNReason; set => Set(ref _cNReason, value); }
-        private string _retrieveCustomerSetting;
-        public string RetrieveCustomerSetting { get => _retrieveCustomerSetting; set => Set(ref _retrieveCustomerSetting, value); }
+        private CustomerEntity _retrieveCustomerSetting;
+        public CustomerEntity RetrieveCustomerSetting { get => _retrieveCustomerSetting; set => Set(ref _retrieveCustomerSetting, value); }
         private string _currencyType;
         public string CurrencyType { get => _currencyType; set => Set(ref _currencyType, value); }
         private decimal _conversionRate;

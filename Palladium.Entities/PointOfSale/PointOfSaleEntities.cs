@@ -445,8 +445,8 @@ namespace Palladium.Entities.PointOfSale
         public string AssignedUser { get => _assignedUser; set => Set(ref _assignedUser, value); }
         private string _terminal;
         public string Terminal { get => _terminal; set => Set(ref _terminal, value); }
-        private string _totalSales;
-        public string TotalSales { get => _totalSales; set => Set(ref _totalSales, value); }
+        private decimal _totalSales;
+        public decimal TotalSales { get => _totalSales; set => Set(ref _totalSales, value); }
         private decimal _totalDrops;
         public decimal TotalDrops { get => _totalDrops; set => Set(ref _totalDrops, value); }
         private bool _isDrawerAssigned;
@@ -609,8 +609,8 @@ namespace Palladium.Entities.PointOfSale
         public decimal BankAmount { get => _bankAmount; set => Set(ref _bankAmount, value); }
         private string _bankCurrency;
         public string BankCurrency { get => _bankCurrency; set => Set(ref _bankCurrency, value); }
-        private string _gLHelper;
-        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
+        private GLEntryHelperEntity _gLHelper;
+        public GLEntryHelperEntity GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
         private string _pOSDrawerSessionID;
         public string POSDrawerSessionID { get => _pOSDrawerSessionID; set => Set(ref _pOSDrawerSessionID, value); }
         private bool _isForeign;
@@ -633,10 +633,10 @@ namespace Palladium.Entities.PointOfSale
 
     public partial class POSUnsyncDocumentsEntity : BaseEntity
     {
-        private string _syncErrorCode;
-        public string SyncErrorCode { get => _syncErrorCode; set => Set(ref _syncErrorCode, value); }
-        private string _requiredAdminAction;
-        public string RequiredAdminAction { get => _requiredAdminAction; set => Set(ref _requiredAdminAction, value); }
+        private int _syncErrorCode;
+        public int SyncErrorCode { get => _syncErrorCode; set => Set(ref _syncErrorCode, value); }
+        private bool? _requiredAdminAction;
+        public bool? RequiredAdminAction { get => _requiredAdminAction; set => Set(ref _requiredAdminAction, value); }
         private string _documentData;
         public string DocumentData { get => _documentData; set => Set(ref _documentData, value); }
         private string _syncDocID;

@@ -82,8 +82,8 @@ namespace Palladium.Entities.Workshop
         public decimal EstimatedCost { get => _estimatedCost; set => Set(ref _estimatedCost, value); }
         private decimal _actualCost;
         public decimal ActualCost { get => _actualCost; set => Set(ref _actualCost, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _jobNumber;
         public string JobNumber { get => _jobNumber; set => Set(ref _jobNumber, value); }
         private string _serviceableItem;

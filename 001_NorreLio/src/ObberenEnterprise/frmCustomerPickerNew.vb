@@ -36,7 +36,7 @@ Public Class frmCustomerPickerNew
     Friend listCustNamePicked As New Dictionary(Of String, String)
     Private myAdvSearchForm As frmCustomerAdvSearch
     Dim strOptionalSearch As String = ""
-    Dim objDal As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+    Dim objDal As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
     ''' <summary>
     ''' Reval Day end date
@@ -160,8 +160,8 @@ Public Class frmCustomerPickerNew
 
     Private Sub frmCustomerPicker_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' The search type and sort choice go to user settings, not to the XML file.
-        Common.Settings.mSysVariables.PL_UserSettings.SalesCustSearch = cboSearchType.SelectedIndex
-        Common.Settings.mSysVariables.PL_UserSettings.CustomerSortName = optSortName.Checked
+        Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_UserSettings.SalesCustSearch = cboSearchType.SelectedIndex
+        Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_UserSettings.CustomerSortName = optSortName.Checked
 
     End Sub
 
@@ -418,7 +418,7 @@ Public Class frmCustomerPickerNew
     End Function
 
     Private Function GetMaxCustomerUpdateDate() As DateTime
-        If objDal Is Nothing Then objDal = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        If objDal Is Nothing Then objDal = New Global.Palladium.DAL.DAL(Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
         Dim dateModified As Date?
         Try
             dateModified = objDal.GetMaxLastUpdatedDateOfCustomers()
@@ -457,7 +457,7 @@ Public Class frmCustomerPickerNew
         End If
 
         If blnCheckNationalAcc Then
-            _params.Add(New SqlClient.SqlParameter("@CheckNationalAcc", SqlDbType.Int) With {.Value = Common.Settings.mEntEnums.PL_NationalAccounts.ASN})
+            _params.Add(New SqlClient.SqlParameter("@CheckNationalAcc", SqlDbType.Int) With {.Value = Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_NationalAccounts.ASN})
 
         End If
 
@@ -503,7 +503,7 @@ Public Class frmCustomerPickerNew
         dt.Clear()
 
         If objDal Is Nothing Then
-            objDal = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            objDal = New Global.Palladium.DAL.DAL(Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
         End If
 
         dt = objDal.GetDataTableFromStoredProcedure("SPGetCustomers", _params.ToArray())

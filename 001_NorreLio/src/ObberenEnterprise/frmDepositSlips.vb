@@ -68,7 +68,7 @@ Partial Public Class frmDepositSlips
             ' Attachments for an unrecorded slip are filed under strTempGuid, so they must be
             ' removed here, before strTempGuid is replaced further down. Once recorded (btnRecord
             ' disabled) or while adjusting, the files belong to the posted entry and are kept.
-            Dim DAL = New DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            Dim DAL = New DAL(Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
             Dim SearchParam As New Document
             SearchParam.strDocumentNumber = strTempGuid
@@ -147,10 +147,10 @@ Partial Public Class frmDepositSlips
 
 
         ' Limit date to the allowed range.
-        dtpDate.MinDate = Common.Settings.mSysVariables.dteEarliestAllowed
-        dtpDate.MaxDate = Common.Settings.mSysVariables.dteMaximumAllowed
+        dtpDate.MinDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteEarliestAllowed
+        dtpDate.MaxDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteMaximumAllowed
         ' Value is set after the limits so it falls inside the allowed range.
-        dtpDate.Value = Common.Settings.mSysVariables.dteSessionDate
+        dtpDate.Value = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
         dtpDate.Enabled = True
 
         ' Reset Comment.
@@ -223,7 +223,7 @@ Partial Public Class frmDepositSlips
         ClearForm(False)
         ' Uses whatever strTempGuid ClearForm left, so the paperclip icon matches the slip still
         ' shown even when the clear was declined.
-        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
     End Sub
 
     ''' <summary>
@@ -360,9 +360,9 @@ Partial Public Class frmDepositSlips
                     ' Account and department are parsed before the row is cleared, since clearing
                     ' wipes the typed text.
                     Dim strAccount As String = flxAccounts(e.Row, 1)
-                    Dim intAcctNumber As String = Common.Settings.mSysFunctions.GetAccountNumber(strAccount)
+                    Dim intAcctNumber As String = Global.NorreLio.Palladium.Common.Settings.mSysFunctions.GetAccountNumber(strAccount)
                     Dim intDeptNumber As Integer = 0
-                    If mSystemVariables.PL_DepartmentsEnabled Then intDeptNumber = Common.Settings.mSysFunctions.GetDepartmentNumber(strAccount)
+                    If mSystemVariables.PL_DepartmentsEnabled Then intDeptNumber = Global.NorreLio.Palladium.Common.Settings.mSysFunctions.GetDepartmentNumber(strAccount)
                     flxAccounts.Rows.Item(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)
 
                     Try
@@ -373,7 +373,7 @@ Partial Public Class frmDepositSlips
                         cmdSelect.Connection = mSystemVariables.cn
                         ' Dates before the current year began are checked against the last-year
                         ' tables, matching the prior-year flag passed to the picker.
-                        If dtpDate.Value < Common.Settings.mSysVariables.dteCurrentYearBegan Then
+                        If dtpDate.Value < Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then
                             cmdSelect.CommandText = "SELECT intGLNumber, strDesc FROM tblAccountsLY " & _
                                 "WHERE bitInactive = 0 AND bitLinkAP = 0 AND bitLinkAR = 0 AND bitLinkDeposit = 0 AND bitLinkPrePay = 0 AND bitInventory = 0 " & _
                                 "AND (intGroupCode = 1 OR intGroupCode = 2) AND (intAccClass = 1 OR intAccClass = 2 OR intAccClass = 11 OR intAccClass = 12) AND intGLNumber = @SQGLNumber AND strCurrency = @SQHomeCurrency"
@@ -390,7 +390,7 @@ Partial Public Class frmDepositSlips
                         Using rsData As SqlClient.SqlDataReader = cmdSelect.ExecuteReader(CommandBehavior.SingleRow)
                             If rsData.HasRows Then
                                 rsData.Read()
-                                flxAccounts(e.Row, 1) = Common.Settings.mSysFunctions.GetAccountNumberForDisplay(CStr(rsData(0)), intDeptNumber)
+                                flxAccounts(e.Row, 1) = Global.NorreLio.Palladium.Common.Settings.mSysFunctions.GetAccountNumberForDisplay(CStr(rsData(0)), intDeptNumber)
                                 flxAccounts(e.Row, 2) = CStr(rsData(1))
                                 rsData.Close()
                             Else
@@ -413,7 +413,7 @@ Partial Public Class frmDepositSlips
                         If intDeptNumber <> 0 Then
                             Dim cmdDept As New SqlClient.SqlCommand
                             cmdDept.Connection = mSystemVariables.cn
-                            If dtpDate.Value < Common.Settings.mSysVariables.dteCurrentYearBegan Then
+                            If dtpDate.Value < Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then
                                 cmdDept.CommandText = "SELECT COUNT(intGLNumber) FROM tblAccountsDeptLY WHERE intGLNumber = @SQAccount AND intDept = @SQDept"
                             Else
                                 cmdDept.CommandText = "SELECT COUNT(intGLNumber) FROM tblAccountsDept WHERE intGLNumber = @SQAccount AND intDept = @SQDept"
@@ -487,12 +487,12 @@ Partial Public Class frmDepositSlips
     Private Sub flxAccounts_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) _
     Handles flxAccounts.CellButtonClick
         Dim frmAcctPick As frmAccountPicker
-        If dtpDate.Value < Common.Settings.mSysVariables.dteCurrentYearBegan Then
+        If dtpDate.Value < Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then
             ' The second argument is True only for dates before the current year began, in step
             ' with the last-year tables used in AfterEdit.
-            frmAcctPick = New frmAccountPicker(frmAccountPicker.AcctToFind.BankTransfer, True, True, "", "", Common.Settings.mEnums.PL_DepartmentReq.NotRequired, Date.MinValue, False, "", Nothing, False)
+            frmAcctPick = New frmAccountPicker(frmAccountPicker.AcctToFind.BankTransfer, True, True, "", "", Global.NorreLio.Palladium.Common.Settings.mEnums.PL_DepartmentReq.NotRequired, Date.MinValue, False, "", Nothing, False)
         Else
-            frmAcctPick = New frmAccountPicker(frmAccountPicker.AcctToFind.BankTransfer, False, True, "", "", Common.Settings.mEnums.PL_DepartmentReq.NotRequired, Date.MinValue, False, "", Nothing, False)
+            frmAcctPick = New frmAccountPicker(frmAccountPicker.AcctToFind.BankTransfer, False, True, "", "", Global.NorreLio.Palladium.Common.Settings.mEnums.PL_DepartmentReq.NotRequired, Date.MinValue, False, "", Nothing, False)
         End If
         If frmAcctPick.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             flxAccounts.Rows.Item(e.Row).Clear(C1.Win.C1FlexGrid.ClearFlags.Content)

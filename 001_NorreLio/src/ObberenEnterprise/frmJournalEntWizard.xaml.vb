@@ -23,7 +23,7 @@ Namespace NorreLio.PalladiumEnterprise
         Private blnIsLoaded As Boolean = False
 
         Public Sub New(ByVal dteReversingDate As Date)
-            dal = New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            dal = New Global.Palladium.DAL.DAL(Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
             mdtpReversingDate = dteReversingDate
             InitializeComponent()
         End Sub
@@ -107,13 +107,13 @@ Namespace NorreLio.PalladiumEnterprise
         End Sub
 
         Private Sub SetDefaultRevaluationDate()
-            dtpStartDate.DateTime = Common.Settings.mSysVariables.dteSessionDate
+            dtpStartDate.DateTime = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
 
             ' The end date is the earlier of the year end and the session date.
-            If Common.Settings.mSysVariables.dteCurrentYearEnds <= Common.Settings.mSysVariables.dteSessionDate Then
-                dtpEndDate.DateTime = Common.Settings.mSysVariables.dteCurrentYearEnds
+            If Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds <= Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate Then
+                dtpEndDate.DateTime = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
             Else
-                dtpEndDate.DateTime = Common.Settings.mSysVariables.dteSessionDate
+                dtpEndDate.DateTime = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
             End If
 
             ' The range ends on the end date and covers one month. For example, an end date of 15

@@ -239,14 +239,14 @@ Public Class frmRptItemWhereUsed
             End Using
             ' An empty result is raised as an error, so a blank report is never loaded into the
             ' viewer or prepared for export.
-            If oDS.Tables(0).Rows.Count = 0 Then Throw New Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+            If oDS.Tables(0).Rows.Count = 0 Then Throw New Global.NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
 
             'For report export ability (email and export buttons)
             LoadReportToExport(oDS)
 
             ' Merge copies the rows into the report's own dataset, which the report binds to.
             Me.aReport.DsItemWhereUsed1.Merge(oDS)
-            aReport.CoName.Value = Common.Settings.mSysVariables.PL_CurrentCompanyName
+            aReport.CoName.Value = Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
             Me.aReport.ReportFooter.Value = mSystemVariables.PL_ReportFooter
             Me.Viewer1.LoadDocument(Me.aReport)
 
@@ -270,32 +270,32 @@ Public Class frmRptItemWhereUsed
 #Region " Report Export and Email Functions "
 
     Private Sub tsmEmail_PDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_PDF.Click
-        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
+        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
                                              Me.Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmEmail_Excel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
-        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
+        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
                                                aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmEmail_Word_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmEmail_Word.Click
-        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
+        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
                                               Me.Viewer1.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmExport_PDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_PDF.Click
-        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
+        clExportReports.arSectionExportToPDF(String.Format("{0} - {1}", Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
                                              Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
-        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
+        clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
                                                aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
     Private Sub tsmExport_Word_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExport_Word.Click
-        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
+        clExportReports.arSectionExportToWord(String.Format("{0} - {1}", Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), _
                                               Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
 

@@ -39,7 +39,7 @@ Namespace NorreLio.PalladiumEnterprise
                 ' column order must match the order of the variables filled here.
                 Using OSQdr As SqlClient.SqlDataReader = OSQcmd.ExecuteReader
                     If OSQdr.HasRows = False Then
-                        Throw New Common.Helpers.InvalidUserOperationException("SMS System Not Setup under SMS Control.")
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("SMS System Not Setup under SMS Control.")
                     End If
                     OSQdr.Read()
                     strServerUsername = OSQdr.Item(0)
@@ -47,7 +47,7 @@ Namespace NorreLio.PalladiumEnterprise
                     Try
                         ' The stored password may be encrypted or plain. If decryption throws, the
                         ' raw value is used as is.
-                        strServerPassword = EncryptionHelper.DecryptString(OSQdr.Item(1), Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
+                        strServerPassword = EncryptionHelper.DecryptString(OSQdr.Item(1), Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
                     Catch ex As Exception
                         strServerPassword = OSQdr.Item(1)
                     End Try
@@ -60,7 +60,7 @@ Namespace NorreLio.PalladiumEnterprise
                     OSQdr.Close()
                 End Using
 
-                If blnControlDisabled = True Then Throw New Common.Helpers.InvalidUserOperationException("SMS System is disabled.")
+                If blnControlDisabled = True Then Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("SMS System is disabled.")
 
                 Dim MyMessages As clSMS
                 MyMessages = New clSMS
@@ -158,7 +158,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                         ' Only the first 50 characters of the server response are encrypted and
                         ' stored.
-                        ARsent.Parameters.AddWithValue("@SQstrServerID", EncryptionHelper.EncryptString(Mid(MyMessages.Item(j).ServerResponse, 1, 50), Common.Shared.SystemVariables.PL_EncryptKeyOwnership))
+                        ARsent.Parameters.AddWithValue("@SQstrServerID", EncryptionHelper.EncryptString(Mid(MyMessages.Item(j).ServerResponse, 1, 50), Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership))
                         ARsent.Parameters.AddWithValue("@SQbitProcessed", True)
                         ARsent.Parameters.AddWithValue("@SQRecordID", MyMessages.Item(j).DatabaseID)
 
@@ -229,7 +229,7 @@ Namespace NorreLio.PalladiumEnterprise
                     ARnewreply.Parameters.AddWithValue("@strMessage", MyReplies.Item(jj).Message)
                     ARnewreply.Parameters.AddWithValue("@strSentBy", MyReplies.Item(jj).CustID)
                     ARnewreply.Parameters.AddWithValue("@dteSent", MyReplies.Item(jj).RecdDate)
-                    ARnewreply.Parameters.AddWithValue("@strServerID", EncryptionHelper.EncryptString(MyReplies.Item(jj).SendID, Common.Shared.SystemVariables.PL_EncryptKeyOwnership))
+                    ARnewreply.Parameters.AddWithValue("@strServerID", EncryptionHelper.EncryptString(MyReplies.Item(jj).SendID, Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership))
                     ' Replies are stored with both bitProcessed and bitReply set, so the pending
                     ' query at the top never picks them up for sending.
                     ARnewreply.Parameters.AddWithValue("@bitProcessed", True)
@@ -278,12 +278,12 @@ Namespace NorreLio.PalladiumEnterprise
 
                 Using OSQdr As SqlClient.SqlDataReader = OSQcmd.ExecuteReader
                     If OSQdr.HasRows = False Then
-                        Throw New Common.Helpers.InvalidUserOperationException("SMS System Not Setup under SMS Control.")
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("SMS System Not Setup under SMS Control.")
                     End If
                     OSQdr.Read()
                     strBase = OSQdr.Item(0)
                     Try
-                        strServerUsername = EncryptionHelper.DecryptString(OSQdr.Item(1), Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
+                        strServerUsername = EncryptionHelper.DecryptString(OSQdr.Item(1), Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
                     Catch ex As Exception
                         strServerUsername = OSQdr.Item(1)
                     End Try
@@ -301,7 +301,7 @@ Namespace NorreLio.PalladiumEnterprise
                     Dim numCredits As String = WebSMS.CheckCredits(strBase, strServerUsername)
 
                     If IsNumeric(numCredits) = False Then
-                        Throw New Common.Helpers.SMSGatewayException("Username / Password failure.")
+                        Throw New Global.Palladium.Common.Helpers.SMSGatewayException("Username / Password failure.")
                     Else
                         Return CInt(numCredits)
                     End If
@@ -313,7 +313,7 @@ Namespace NorreLio.PalladiumEnterprise
                     Try
                         Dim numCreds As String = InfobipCredits(strBase, strServerUsername)
                         If IsNumeric(numCreds) = False Then
-                            Throw New Common.Helpers.SMSGatewayException("Base URL / API Key failure.")
+                            Throw New Global.Palladium.Common.Helpers.SMSGatewayException("Base URL / API Key failure.")
                         Else
                             ' On a tie CInt rounds a fractional balance to the nearest even
                             ' number, so "125.5" gives 126 and "124.5" gives 124.

@@ -110,27 +110,27 @@ Public Class frmProjectsPicker
                     ' Joins the customer name and its description, so "C1" and "Main" give "C1
                     ' Main".
                     itmAdd.SubItems.Add(rsProjs(2) & " " & rsProjs(3))
-                    Dim intStat As Common.Settings.mEntEnums.PL_ProjectStatus = rsProjs(4)
+                    Dim intStat As Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus = rsProjs(4)
                     Select Case intStat
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.BID_SUBMITTED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.BID_SUBMITTED
                             itmAdd.SubItems.Add("Bid Submitted")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.ACCEPTED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.ACCEPTED
                             itmAdd.SubItems.Add("Accepted")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.IN_PROGRESS
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.IN_PROGRESS
                             itmAdd.SubItems.Add("In Progress")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.DELAYED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.DELAYED
                             itmAdd.SubItems.Add("Delayed")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.WAITING
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.WAITING
                             itmAdd.SubItems.Add("Waiting")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.RETAINAGE
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.RETAINAGE
                             itmAdd.SubItems.Add("Retainage")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.CLOSED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.CLOSED
                             itmAdd.SubItems.Add("Closed")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.COMPLETED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.COMPLETED
                             itmAdd.SubItems.Add("Completed")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.NOT_ACCEPTED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.NOT_ACCEPTED
                             itmAdd.SubItems.Add("Not Accepted")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.TERMINATED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.TERMINATED
                             itmAdd.SubItems.Add("Terminated")
                         Case Else
                             itmAdd.SubItems.Add("UNKNOWN")
@@ -141,25 +141,25 @@ Public Class frmProjectsPicker
                     itmAddCopy.SubItems.Add(rsProjs(1))
                     itmAddCopy.SubItems.Add(rsProjs(2) & " " & rsProjs(3))
                     Select Case intStat
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.BID_SUBMITTED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.BID_SUBMITTED
                             itmAddCopy.SubItems.Add("Bid Submitted")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.ACCEPTED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.ACCEPTED
                             itmAddCopy.SubItems.Add("Accepted")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.IN_PROGRESS
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.IN_PROGRESS
                             itmAddCopy.SubItems.Add("In Progress")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.DELAYED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.DELAYED
                             itmAddCopy.SubItems.Add("Delayed")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.WAITING
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.WAITING
                             itmAddCopy.SubItems.Add("Waiting")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.RETAINAGE
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.RETAINAGE
                             itmAddCopy.SubItems.Add("Retainage")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.CLOSED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.CLOSED
                             itmAddCopy.SubItems.Add("Closed")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.COMPLETED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.COMPLETED
                             itmAddCopy.SubItems.Add("Completed")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.NOT_ACCEPTED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.NOT_ACCEPTED
                             itmAddCopy.SubItems.Add("Not Accepted")
-                        Case Common.Settings.mEntEnums.PL_ProjectStatus.TERMINATED
+                        Case Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_ProjectStatus.TERMINATED
                             itmAddCopy.SubItems.Add("Terminated")
                         Case Else
                             itmAddCopy.SubItems.Add("UNKNOWN")

@@ -107,7 +107,7 @@ Partial Public Class frmPurchasesBulkRFQ
 
             ' MinDate is set first because assigning a Value below MinDate throws. Any such error
             ' is swallowed and the required date stays as it was.
-            dtpReqDate.MinDate = Common.Settings.mSysVariables.dteEarliestAllowed
+            dtpReqDate.MinDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteEarliestAllowed
 
             ' Required date is the document date plus intReqDays, e.g. 14 days after the document
             ' date when intReqDays is 14.
@@ -140,7 +140,7 @@ Partial Public Class frmPurchasesBulkRFQ
         ' Spell checking applies only to the description column.
         If e.Col <> 2 Then Exit Sub
         Try
-            If Common.Settings.mSysVariables.PL_CurrentSpellCheckDictionary <> Common.Settings.mEnums.PL_SpellCheckMode.PL_SpellCheckDisabled Then
+            If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentSpellCheckDictionary <> Global.NorreLio.Palladium.Common.Settings.mEnums.PL_SpellCheckMode.PL_SpellCheckDisabled Then
                 ' Get access to the active editor.
                 Dim txt As TextBoxBase = TryCast(flxRequiredItems.Editor, TextBoxBase)
                 'Turn on spell checking.
@@ -281,14 +281,14 @@ Partial Public Class frmPurchasesBulkRFQ
                             LoadDimensions(Row)
                         Else
                             ' Non-stock items keep the quantity of 1 set by the lookup.
-                            If CInt(flxRequiredItems.Item(Row, 5)) <> Common.Settings.mEnums.InvType.NonStockInventoryItem Then
+                            If CInt(flxRequiredItems.Item(Row, 5)) <> Global.NorreLio.Palladium.Common.Settings.mEnums.InvType.NonStockInventoryItem Then
                                 flxRequiredItems.Item(Row, 3) = qty
                             End If
                         End If
 
                     Catch ex As Exception
                         ' If the profile check fails, the picker quantity is still applied.
-                        If CInt(flxRequiredItems.Item(Row, 5)) <> Common.Settings.mEnums.InvType.NonStockInventoryItem Then
+                        If CInt(flxRequiredItems.Item(Row, 5)) <> Global.NorreLio.Palladium.Common.Settings.mEnums.InvType.NonStockInventoryItem Then
                             flxRequiredItems.Item(Row, 3) = qty
                         End If
                         ErrorDialog.Show(ex, Me, False)

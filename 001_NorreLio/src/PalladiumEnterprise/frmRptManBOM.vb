@@ -119,7 +119,7 @@ Public Class frmRptManBOM
                     ' An empty result is raised as an error so the catch below shows it and sends
                     ' the user back to the options.
                     If ds.Tables(0).Rows.Count = 0 Then
-                        Throw New Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                        Throw New Global.NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
                     End If
                     cReportSum.SetDataSource(ds)
 
@@ -136,7 +136,7 @@ Public Class frmRptManBOM
                     cReport = New crManBOMList
                     Dim ds As dsManufactureBOM = uFillData()
                     If ds.Tables(0).Rows.Count = 0 Then
-                        Throw New Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
+                        Throw New Global.NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
                     End If
                     cReport.SetDataSource(ds)
 

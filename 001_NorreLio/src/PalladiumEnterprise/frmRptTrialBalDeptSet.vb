@@ -4,13 +4,13 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptTrialBalDeptSet
 
     Dim dteMaxJourDate As Date
-    Dim dteMaxJourDateLY As Date = Common.Settings.mSysVariables.dteLYEnded
+    Dim dteMaxJourDateLY As Date = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
     ''' <summary>
     ''' The historical default range covers the year before last year began. If last year started on
     ''' day D, this runs from D minus one year to D minus one day.
     ''' </summary>
-    Dim dteMinJourDateHist As Date = DateAdd(DateInterval.Year, -1, Common.Settings.mSysVariables.dteLYStarted)
-    Dim dteMaxJourDateHist As Date = DateAdd(DateInterval.Day, -1, Common.Settings.mSysVariables.dteLYStarted)
+    Dim dteMinJourDateHist As Date = DateAdd(DateInterval.Year, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
+    Dim dteMaxJourDateHist As Date = DateAdd(DateInterval.Day, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
     ''' <summary>
     ''' Set only when a historical year is selected, for use by the caller.
     ''' </summary>
@@ -49,12 +49,12 @@ Public Class frmRptTrialBalDeptSet
                         ' Else.
                         dteMaxJourDate = drdJDates(0)
                     Else
-                        dteMaxJourDate = Common.Settings.mSysVariables.dteCurrentYearBegan
+                        dteMaxJourDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
                     End If
                     drdJDates.Close()
                 End Using
             Catch ex As Exception
-                dteMaxJourDate = Common.Settings.mSysVariables.dteCurrentYearBegan
+                dteMaxJourDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
             End Try
 
             Try
@@ -122,10 +122,10 @@ Public Class frmRptTrialBalDeptSet
             cboCurrencyCodes.SelectedIndex = intHummbugCurrencyCodesIndex
 
         Catch ex As Exception
-            dteMaxJourDate = Common.Settings.mSysVariables.dteCurrentYearBegan
-            dteMaxJourDateLY = Common.Settings.mSysVariables.dteLYEnded
-            dteMinJourDateHist = DateAdd(DateInterval.Year, -1, Common.Settings.mSysVariables.dteLYStarted)
-            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, Common.Settings.mSysVariables.dteLYStarted)
+            dteMaxJourDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
+            dteMaxJourDateLY = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
+            dteMinJourDateHist = DateAdd(DateInterval.Year, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
+            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -136,9 +136,9 @@ Public Class frmRptTrialBalDeptSet
         ' Clamp each date so the picker never gets a maximum earlier than its minimum. This must
         ' happen before the default option is checked below, because that handler reads these
         ' values.
-        If dteMaxJourDate < Common.Settings.mSysVariables.dteCurrentYearBegan Then dteMaxJourDate = Common.Settings.mSysVariables.dteCurrentYearBegan
-        If dteMaxJourDateLY < Common.Settings.mSysVariables.dteLYStarted Then dteMaxJourDateLY = Common.Settings.mSysVariables.dteLYEnded
-        If dteMaxJourDateHist < DateAdd(DateInterval.Year, -1, Common.Settings.mSysVariables.dteLYStarted) Then dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, Common.Settings.mSysVariables.dteLYStarted)
+        If dteMaxJourDate < Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan Then dteMaxJourDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
+        If dteMaxJourDateLY < Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted Then dteMaxJourDateLY = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
+        If dteMaxJourDateHist < DateAdd(DateInterval.Year, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted) Then dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
 
         ' This runs only when no year option is checked yet. Checking Current fires its handler,
         ' which sets the picker range and value.
@@ -184,7 +184,7 @@ Public Class frmRptTrialBalDeptSet
             ' earlier than the old MinDate.
             dtpAsAt.MinDate = mSystemVariables.PL_MinDate
             dtpAsAt.MaxDate = mSystemVariables.PL_MaxDate
-            dtpAsAt.MinDate = Common.Settings.mSysVariables.dteCurrentYearBegan
+            dtpAsAt.MinDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
             dtpAsAt.MaxDate = dteMaxJourDate
             dtpAsAt.Value = dteMaxJourDate
         End If
@@ -198,7 +198,7 @@ Public Class frmRptTrialBalDeptSet
             ' Widen before narrowing, for the same reason as the current-year handler.
             dtpAsAt.MinDate = mSystemVariables.PL_MinDate
             dtpAsAt.MaxDate = mSystemVariables.PL_MaxDate
-            dtpAsAt.MinDate = Common.Settings.mSysVariables.dteLYStarted
+            dtpAsAt.MinDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted
             dtpAsAt.MaxDate = dteMaxJourDateLY
             dtpAsAt.Value = dteMaxJourDateLY
         End If

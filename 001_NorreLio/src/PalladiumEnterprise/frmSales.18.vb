@@ -26,7 +26,7 @@ Partial Public Class frmSales
         If Len(txtCustNumber.Text) <> 0 Then
             Try
                 If e.Col = 1 Then
-                    If ReferenceProcessDocsSales = Common.Settings.mEnums.PL_Processing.PL_Picking_Pack Or ReferenceProcessDocsSales = Common.Settings.mEnums.PL_Processing.PL_Time_Better_Pricing Then
+                    If ReferenceProcessDocsSales = Global.NorreLio.Palladium.Common.Settings.mEnums.PL_Processing.PL_Picking_Pack Or ReferenceProcessDocsSales = Global.NorreLio.Palladium.Common.Settings.mEnums.PL_Processing.PL_Time_Better_Pricing Then
                         ' In these two modes, a click on a cell that already holds an item while
                         ' blnGridInvExists is set only clears the flag. No picker opens, so that
                         ' one click is consumed.
@@ -99,7 +99,7 @@ Partial Public Class frmSales
                     ' Bin refresh and availability checks run only for invoices and credit notes.
                     If TransactionType = SalesType.Invoice Or TransactionType = SalesType.CreditNote Then
                         'If kit then always refresh, as estimated components may be on line, and these need reserving
-                        If CInt(flxSales(e.Row, 15)) <> Common.Settings.mEnums.InvJournalType.PL_Kit_Master Then getAllBinItems(flxSales(e.Row, 1), flxSales(e.Row, 3), flxSales(e.Row, 82), flxSales(e.Row, 15), txtDocNumber.Text)
+                        If CInt(flxSales(e.Row, 15)) <> Global.NorreLio.Palladium.Common.Settings.mEnums.InvJournalType.PL_Kit_Master Then getAllBinItems(flxSales(e.Row, 1), flxSales(e.Row, 3), flxSales(e.Row, 82), flxSales(e.Row, 15), txtDocNumber.Text)
                         ' The flag is reset before the availability check so it starts from
                         ' unassigned.
                         blnSerialNumberAssigned = False
@@ -184,7 +184,7 @@ Partial Public Class frmSales
                                     SerialDetails.Item(i1 - 1).Location = ""
                                     ' Placeholder entries get quantity 0 for the do-not-assign
                                     ' type and 1 for every other type.
-                                    If SerialLotType = Common.Settings.mEnums.PL_SerialLotType.PL_DoNotAssignQuantities Then
+                                    If SerialLotType = Global.NorreLio.Palladium.Common.Settings.mEnums.PL_SerialLotType.PL_DoNotAssignQuantities Then
                                         SerialDetails.Item(i1 - 1).Quantity = 0
                                     Else
                                         SerialDetails.Item(i1 - 1).Quantity = 1
@@ -241,7 +241,7 @@ Partial Public Class frmSales
                     '*************** Selling Price
                     If Len(flxSales(e.Row, 1)) = 0 Then Exit Sub
                     ' Kit masters have no price to pick.
-                    If CInt(flxSales(e.Row, 15)) = Common.Settings.mEnums.InvJournalType.PL_Kit_Master Then Exit Sub
+                    If CInt(flxSales(e.Row, 15)) = Global.NorreLio.Palladium.Common.Settings.mEnums.InvJournalType.PL_Kit_Master Then Exit Sub
                     Dim frmNew As New frmSalesPrice
                     Try
 

@@ -46,7 +46,7 @@ Partial Public Class frmSalesImportExport
             For i As Integer = 1 To flxImportExport.Rows.Count - 1
                 Pallets.Add("'" & Convert.ToString(flxImportExport.Rows(i).Item(54)).Replace("'", "''") & "'")
             Next
-            Dim oInvExempts As New Common.Tax.clTaxExemptions
+            Dim oInvExempts As New Global.NorreLio.Palladium.Common.Tax.clTaxExemptions
 
             If cn.State <> ConnectionState.Open Then cn.Open()
 
@@ -150,7 +150,7 @@ Partial Public Class frmSalesImportExport
 
                         ' Only rows flagged as included produce a line.
                         If CBool(drDelCost("bitIncluded")) Then
-                            Dim oTaxExemptsD As New Common.Tax.clTaxExemptions
+                            Dim oTaxExemptsD As New Global.NorreLio.Palladium.Common.Tax.clTaxExemptions
                             Dim cmd As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn, Trans)
                             ' Column 1 is used as the part number for the part's tax exemption
                             ' lookup.
@@ -161,7 +161,7 @@ Partial Public Class frmSalesImportExport
                                 End While
                                 dr.Close()
                             End Using
-                            Dim oTaxLine As New Common.Tax.clTaxLine(oTaxCodes, oInvExempts, oTaxExemptsD)
+                            Dim oTaxLine As New Global.NorreLio.Palladium.Common.Tax.clTaxLine(oTaxCodes, oInvExempts, oTaxExemptsD)
 
                             'Set to ex tax amount
                             oTaxLine.InputTaxCode = drDelCost.Item(4)
@@ -247,20 +247,20 @@ Partial Public Class frmSalesImportExport
                                 ' line before the new row's values are loaded. On the first row
                                 ' strPart is still empty, so no line is added.
                                 If strPart <> CStr(drRate("strPartNumber")) Or Not intBillingMethod = CInt(drRate("intBillingMethod")) Or decMinCharge <> CDec(drRate("decMinCharge")) Or strTaxCode <> CStr(drRate("strTaxCode")) Then
-                                    Dim oTaxExemptsR As New Common.Tax.clTaxExemptions
+                                    Dim oTaxExemptsR As New Global.NorreLio.Palladium.Common.Tax.clTaxExemptions
                                     If cn.State <> ConnectionState.Open Then cn.Open()
                                     Dim cmdTaxR As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn, Trans)
                                     ' strPart still holds the finished group's part at this point,
                                     ' so its tax exemptions are the ones looked up.
                                     cmdTaxR.Parameters.AddWithValue("@SQPart", strPart)
-                                    Dim oTaxLineR As Common.Tax.clTaxLine
+                                    Dim oTaxLineR As Global.NorreLio.Palladium.Common.Tax.clTaxLine
                                     Using drTaxR As SqlClient.SqlDataReader = cmdTaxR.ExecuteReader
                                         While drTaxR.Read
                                             oTaxExemptsR.Add(CStr(drTaxR.Item(0)))
                                         End While
                                         drTaxR.Close()
                                     End Using
-                                    oTaxLineR = New Common.Tax.clTaxLine(oTaxCodes, oInvExempts, oTaxExemptsR)
+                                    oTaxLineR = New Global.NorreLio.Palladium.Common.Tax.clTaxLine(oTaxCodes, oInvExempts, oTaxExemptsR)
                                     oTaxLineR.InputTaxCode = strTaxCode
                                     If intBillingMethod = 7 And dblVolume = 0 Then
                                         oTaxLineR.InputLineAmount = 0
@@ -405,18 +405,18 @@ Partial Public Class frmSalesImportExport
                         oLastLine.Location = FetchInvLocation(strPart, False, "", Trans)
                         oLastLine.PartDesc = strPartDesc
                         oLastLine.SellFromStock = 1
-                        Dim oTaxExemptsL As New Common.Tax.clTaxExemptions
+                        Dim oTaxExemptsL As New Global.NorreLio.Palladium.Common.Tax.clTaxExemptions
                         If cn.State <> ConnectionState.Open Then cn.Open()
                         Dim cmdTaxL As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn, Trans)
                         cmdTaxL.Parameters.AddWithValue("@SQPart", strPart)
-                        Dim oTaxLineL As Common.Tax.clTaxLine
+                        Dim oTaxLineL As Global.NorreLio.Palladium.Common.Tax.clTaxLine
                         Using drTaxL As SqlClient.SqlDataReader = cmdTaxL.ExecuteReader
                             While drTaxL.Read
                                 oTaxExemptsL.Add(CStr(drTaxL.Item(0)))
                             End While
                             drTaxL.Close()
                         End Using
-                        oTaxLineL = New Common.Tax.clTaxLine(oTaxCodes, oInvExempts, oTaxExemptsL)
+                        oTaxLineL = New Global.NorreLio.Palladium.Common.Tax.clTaxLine(oTaxCodes, oInvExempts, oTaxExemptsL)
                         oTaxLineL.InputTaxCode = strTaxCode
                         If intBillingMethod = 7 And dblVolume = 0 Then
                             oTaxLineL.InputLineAmount = 0

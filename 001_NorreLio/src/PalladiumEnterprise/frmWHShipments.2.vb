@@ -11,7 +11,7 @@ Partial Public Class frmWHShipments
         Try
             ' Each activation refreshes the paperclip icon, because attachments may have been
             ' added while another window had focus.
-            General.SetExistingFiles(strTempGuid, Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
             InteropHelper.LogError(ex)
         End Try
@@ -38,7 +38,7 @@ Partial Public Class frmWHShipments
         End If
         'Remove any files that were unlinked
         If btnRecord.Enabled And Not blnAdjusting Then
-            Dim oDocs As New Global.Palladium.DAL.DAL(Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            Dim oDocs As New Global.Palladium.DAL.DAL(Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
             Dim oDocument As New Global.Palladium.DAL.Document
             ' Attachments for an unrecorded shipment are filed under strTempGuid as their document
             ' number.
@@ -55,18 +55,18 @@ Partial Public Class frmWHShipments
         Try
             ' A dictionary setting of 1 turns spell checking off. Any error while loading
             ' dictionaries is ignored so the form still opens.
-            If Common.Settings.mSysVariables.PL_CurrentSpellCheckDictionary <> 1 Then
+            If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentSpellCheckDictionary <> 1 Then
                 C1SpellChecker1.SetActiveSpellChecking(txtNotes, True)
-                C1SpellChecker1.MainDictionary.FileName = Application.StartupPath & "\" & Common.Settings.mSysFunctions.GetCurrentDictionaryFileName
+                C1SpellChecker1.MainDictionary.FileName = Application.StartupPath & "\" & Global.NorreLio.Palladium.Common.Settings.mSysFunctions.GetCurrentDictionaryFileName
                 C1SpellChecker1.UserDictionary.FileName = Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) & "\CustomDict.dct"
             End If
         Catch
         End Try
         ' The date picker range starts one month before the session date and ends at the current
         ' year end.
-        dtePickerStartDate = DateAdd(DateInterval.Month, -1, Common.Settings.mSysVariables.dteSessionDate)
-        dtePickerEndDate = Common.Settings.mSysVariables.dteCurrentYearEnds
-        tslCoName.Text = Common.Settings.mSysVariables.PL_CurrentCompanyName
+        dtePickerStartDate = DateAdd(DateInterval.Month, -1, Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate)
+        dtePickerEndDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
+        tslCoName.Text = Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
         'Set labels
         btnRecord.Text = PL_NameRecord
         ' "#Rec#" is replaced by the record label. An ampersand is added only when that label
@@ -103,7 +103,7 @@ Partial Public Class frmWHShipments
             End Try
         End Try
 
-        txtNoCopies.Text = Common.Settings.mSysVariables.PL_UserSettings.NoSalesCopies
+        txtNoCopies.Text = Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_UserSettings.NoSalesCopies
         'New form
         Call ClearForm(True)
         'Populate Factor
@@ -173,7 +173,7 @@ Partial Public Class frmWHShipments
         ' For example, with lngNextSHNumber = 42 and user prefix "A", this gives "SH-A-000000042".
         ' Numbers of 9 or more digits get no padding.
         txtDocNumber.Text = GetNextDocNumber()
-        dtpRequested.Value = Common.Settings.mSysVariables.dteSessionDate
+        dtpRequested.Value = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
         txtReference.Clear()
         txtDelRouteCode.Clear()
         txtDelRouteDesc.Clear()
@@ -184,9 +184,9 @@ Partial Public Class frmWHShipments
         ResetDateCombo()
         ' Value is assigned after both bounds, and it must lie between dteEarliestAllowed and
         ' dteMaximumAllowed, or DateTimePicker throws.
-        dtpDocDate.MinDate = Common.Settings.mSysVariables.dteEarliestAllowed
-        dtpDocDate.MaxDate = Common.Settings.mSysVariables.dteMaximumAllowed
-        dtpDocDate.Value = Common.Settings.mSysVariables.dteSessionDate
+        dtpDocDate.MinDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteEarliestAllowed
+        dtpDocDate.MaxDate = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteMaximumAllowed
+        dtpDocDate.Value = Global.NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
         cboType.Enabled = False
         cboType.Text = ""
         ' Dropping to 1 row removes every data row but keeps the header. Going back to 2 adds one
@@ -242,7 +242,7 @@ Partial Public Class frmWHShipments
         ClearForm(False)
         ' The paperclip icon is refreshed for whichever key is current, including when the clear
         ' was declined.
-        General.SetExistingFiles(strTempGuid, Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
     End Sub
 
     Private Sub populateFactor()

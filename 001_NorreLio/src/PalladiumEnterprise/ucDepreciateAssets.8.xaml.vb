@@ -181,7 +181,7 @@ Partial Public Class ucDepreciateAssets
                                 ' integer account numbers on the asset.
                                 If objPreviousDepreciation.TransactionDate = dteDepreciationDateString And
                                     objPreviousDepreciation.AssetType = objAsset.strCode And
-                                    Common.Settings.mSysFunctions.GetAccountNumber(
+                                    Global.NorreLio.Palladium.Common.Settings.mSysFunctions.GetAccountNumber(
                                         objPreviousDepreciation.AccNumber) = objAsset.intDepAccNo Then
 
                                     objDepreciation = objPreviousDepreciation
@@ -195,7 +195,7 @@ Partial Public Class ucDepreciateAssets
 
                                 ElseIf objPreviousDepreciation.TransactionDate = dteDepreciationDateString And
                                objPreviousDepreciation.AssetType = objAsset.strCode And
-                               Common.Settings.mSysFunctions.GetAccountNumber(
+                               Global.NorreLio.Palladium.Common.Settings.mSysFunctions.GetAccountNumber(
                                    objPreviousDepreciation.AccNumber) = objAsset.intExpAccNo Then
 
                                     objDepreciation = objPreviousDepreciation
@@ -250,7 +250,7 @@ Partial Public Class ucDepreciateAssets
             ' The Throw is caught below, so the user sees the message in the error dialog. The
             ' grids and the disabled buttons are then left as they were.
             If calculationsMethod1.Count = 0 And calculationsMethod2.Count = 0 And calculationsMethod3.Count = 0 And calculationsMethod4.Count = 0 And calculationsMethod5.Count = 0 Then
-                Throw New Common.Settings.InvalidUserOperationException("No Depreciations exists for the selected date.")
+                Throw New Global.NorreLio.Palladium.Common.Settings.InvalidUserOperationException("No Depreciations exists for the selected date.")
             Else
                 dgCalculationMethod1.ItemsSource = GetMasterDetailsDepreciationData(calculationsMethod1)
                 ' The detail grid reads the child rows through a property named DepreciationList,

@@ -17,7 +17,7 @@ Partial Public Class ucInvDimensions
     End Sub
 
     Private Sub ucInvDimensions_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
-        lblCompanyName.Text = Common.Settings.mSysVariables.PL_CurrentCompanyName
+        lblCompanyName.Text = Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
         'get parent form so we can close it later:
         Dim hwndSource = TryCast(PresentationSource.FromVisual(Me), System.Windows.Interop.HwndSource)
         ' Outside a window there is no source, so parentForm stays Nothing.
@@ -33,7 +33,7 @@ Partial Public Class ucInvDimensions
         Try
             ' Set before the data object is created, so the list is read with the current
             ' company's connection.
-            RennoLia.staticSettings.CnnString = Common.Settings.mSysVariables.PL_CurrentConnectionString
+            RennoLia.staticSettings.CnnString = Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString
             Dim oDims As New RennoLia.tblDimensionProfilesN
             Dim oObservableCollectionDimensions As New ObservableCollection(Of tblDimensionProfiles)(oDims.GettblDimensionProfiles)
             Me.dgDimensions.ItemsSource = oObservableCollectionDimensions
@@ -52,7 +52,7 @@ Partial Public Class ucInvDimensions
                 'launch in Edit mode
 100:            If f.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     MainForm.RefreshAllForms()
-                    If Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm() 'if there is no vpn mode then when we save a new employee, the form is automatically refreshed. If vpn the form never refreshed on its own so we need to refresh it manually here, on activation
+                    If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm() 'if there is no vpn mode then when we save a new employee, the form is automatically refreshed. If vpn the form never refreshed on its own so we need to refresh it manually here, on activation
                 End If
             Catch ex As Exception
                 ErrorDialog.Show(ex, parentForm, False)
@@ -71,7 +71,7 @@ Partial Public Class ucInvDimensions
 
         Finally
             ' Runs in VPN mode even when RefreshAllForms throws, and that error is not reported.
-            If Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm() 'after delete, even if there is vpn, we need to refresh data in control
+            If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm() 'after delete, even if there is vpn, we need to refresh data in control
         End Try
     End Sub
 

@@ -908,7 +908,7 @@ namespace Palladium.ViewModels.CRM
                     InventoryPickerViewModel inventoryPickerViewmodel = new InventoryPickerViewModel(Common.Enums.InventoryTypeFind.All, "", "", false, "REGULAR", "", false, false, "");
                     inventoryPickerViewmodel.CurrentPricelistDate = DateTime.Now.Date;
                     inventoryPickerViewmodel.SelectionMode = EnumHelper.GetDescriptionAttribute(SelectionType.Single);
-                    inventoryPickerViewmodel.InitializeData(isRefreshGrid: true);
+                    inventoryPickerViewmodel.InitializeData(true);
                     bool isPicked = EventOpenInventoryPicker(inventoryPickerViewmodel);
                     // A confirmed dialog with no picked rows leaves the current selection
                     // unchanged.

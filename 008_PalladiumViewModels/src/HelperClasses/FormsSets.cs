@@ -23,7 +23,8 @@ namespace Palladium.ViewModels.HelperClasses
             { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
             { "ReceivablesEmailCN", "col44" }, { "ReceivablesEmailRC", "col46" }, { "ReceivablesEmailST", "col49" },
             { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" },
-            { "WarehouseEmailPS", "col57" }, { "WarehouseEmailMF", "col58" }, { "SP", "strSP" }, { "WarehouseEmailSP", "col56" }
+            { "WarehouseEmailPS", "col57" }, { "WarehouseEmailMF", "col58" }, { "SP", "strSP" }, { "WarehouseEmailSP", "col56" },
+            { "CRMOverDueTaskListing", "strCRMOverDueTaskListing" }, { "CRMProductivityReport", "strCRMProductivityReport" }, { "CRMStatusGroupReport", "strCRMStatusGroupReport" }
         };
 
         // Document key -> printer column in tblFormsP.
@@ -93,6 +94,10 @@ namespace Palladium.ViewModels.HelperClasses
         public string WarehouseEmailSP { get { Fetch(new[] { "WarehouseEmailSP" }); return Form("WarehouseEmailSP"); } }
         public bool TKShowTotalsOnDocNew { get { return _showTotalsOnDocTK; } }
         public string WarehouseEmailPS { get { return Form("WarehouseEmailPS"); } }
+        // The CRM reports' layouts: this machine's, else the global one.
+        public string CRMOverDueTaskListing { get { Fetch(new[] { "CRMOverDueTaskListing" }); return Form("CRMOverDueTaskListing"); } }
+        public string CRMProductivityReport { get { Fetch(new[] { "CRMProductivityReport" }); return Form("CRMProductivityReport"); } }
+        public string CRMStatusGroupReport { get { Fetch(new[] { "CRMStatusGroupReport" }); return Form("CRMStatusGroupReport"); } }
         public string WarehouseEmailMF { get { return Form("WarehouseEmailMF"); } }
 
         public string PrinterTK { get { return Printer("TK"); } }

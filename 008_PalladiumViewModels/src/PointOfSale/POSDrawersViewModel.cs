@@ -4,6 +4,7 @@ using Palladium.Common.Shared;
 using System;
 using System.Linq;
 using Palladium.Common.Helpers;
+using Enums = Palladium.Common.Enums;
 using Palladium.Entities;
 using GalaSoft.MvvmLight;
 using GalaSoft.MvvmLight.Command;

@@ -2855,8 +2855,9 @@ GO
 
 -- In the order of ClPOApprovers' positional INSERT (SMS, e-mail, approver type, notification type).
 CREATE TABLE [dbo].[tblApprovalsNotifications] (
-    [NotificationSMS] bit NULL DEFAULT 0,
-    [NotificationEMAIL] bit NULL DEFAULT 0,
+    -- message templates (001's ClPOApprovers saves the e-mail and SMS texts in them), not flags
+    [NotificationSMS] nvarchar(max) NULL,
+    [NotificationEMAIL] nvarchar(max) NULL,
     [intApproverType] int NULL,
     [intNotificationType] int NULL
 )
@@ -4437,7 +4438,10 @@ CREATE TABLE [dbo].[tblInvIntReqDoc] (
     [strEmpNumber] nvarchar(100) NULL,
     [intDept] int NULL,
     [intIntReqDocID] int NULL,
-    [strComment] nvarchar(max) NULL
+    [strComment] nvarchar(max) NULL,
+    -- an inventory requisition's entry date and total (001's ClPODocsForPOApproval)
+    [dteSystemDate] datetime NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -5528,7 +5532,10 @@ CREATE TABLE [dbo].[tblJournalEntryDocApprovalPending] (
     [bitPosted] bit NULL DEFAULT 0,
     [strJENo] nvarchar(100) NULL,
     [dteDateCreated] datetime NULL,
-    [strUserName] nvarchar(255) NULL
+    [strUserName] nvarchar(255) NULL,
+    -- a pending journal's date and comment (001's ClPODocsForPOApproval)
+    [dteJournalDate] datetime NULL,
+    [strComment] nvarchar(max) NULL
 )
 GO
 
@@ -5751,7 +5758,11 @@ GO
 
 -- The last serviceable item number of the workshop (one row).
 CREATE TABLE [dbo].[tblWSLastIDs] (
-    [lngSINumber] bigint NULL
+    [lngSINumber] bigint NULL,
+    [lngWQNumber] bigint NULL,
+    [lngPJBNumber] bigint NULL,
+    [lngIJBNumber] bigint NULL,
+    [lngIRNumber] bigint NULL
 )
 GO
 
@@ -6876,7 +6887,10 @@ CREATE TABLE [dbo].[tblOrderDocP] (
     [bitSOCopy] bit NULL DEFAULT 0,
     [strNotes] nvarchar(max) NULL,
     [strSalesDocNo] nvarchar(100) NULL,
-    [strStatusTypeCode] nvarchar(100) NULL
+    [strStatusTypeCode] nvarchar(100) NULL,
+    -- who a purchase requisition is bought from and its notes (001's ClPODocsForPOApproval)
+    [strBoughtFrom] nvarchar(255) NULL,
+    [strAddInfo] nvarchar(max) NULL
 )
 GO
 
@@ -7336,8 +7350,11 @@ CREATE TABLE [dbo].[tblPQApprovalsGroup] (
     [intApproverType] int NULL,
     [strGroupName] nvarchar(255) NULL,
     [intNotificationOrder] int NULL,
-    [docLimitIncFrom] nvarchar(100) NULL,
-    [docLimitIncTo] nvarchar(100) NULL
+    [docLimitIncFrom] decimal(19,4) NULL,
+    [docLimitIncTo] decimal(19,4) NULL,
+    -- the group's id: frmPQApprover reads it back with OUTPUT INSERTED.ID
+    [ID] int IDENTITY(1,1) NOT NULL,
+    CONSTRAINT [PK_tblPQApprovalsGroup] PRIMARY KEY ([ID])
 )
 GO
 
@@ -23127,14 +23144,6 @@ GO
 -- Workshop (012 CreateQuotationService): the last workshop quote, process job, invoice job and
 -- inventory requisition numbers beside the serviceable item number, and the kept revisions of
 -- the workshop documents (header and lines as they were, numbered by RevisionNumber).
-ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngWQNumber] bigint NULL
-GO
-ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngPJBNumber] bigint NULL
-GO
-ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngIJBNumber] bigint NULL
-GO
-ALTER TABLE [dbo].[tblWSLastIDs] ADD [lngIRNumber] bigint NULL
-GO
 
 CREATE TABLE [dbo].[tblWSProcessDocREV] (
     [ProcessDocID] nvarchar(255) NULL,
@@ -23286,40 +23295,3 @@ CREATE TABLE [dbo].[tblWSProcessDocREVDT] (
 )
 GO
 
-
--- Columns the documents-awaiting-approval lists read (001's ClPODocsForPOApproval): who a
--- purchase requisition is bought from and its notes, an inventory requisition's entry date and
--- total, an approval group's id, a pending journal's date and comment.
-ALTER TABLE [dbo].[tblOrderDocP] ADD [strBoughtFrom] nvarchar(255) NULL, [strAddInfo] nvarchar(max) NULL
-GO
-ALTER TABLE [dbo].[tblInvIntReqDoc] ADD [dteSystemDate] datetime NULL, [decTotal] decimal(19,4) NULL DEFAULT 0
-GO
-ALTER TABLE [dbo].[tblPQApprovalsGroup] ADD [ID] int NULL
-GO
-ALTER TABLE [dbo].[tblJournalEntryDocApprovalPending] ADD [dteJournalDate] datetime NULL, [strComment] nvarchar(max) NULL
-GO
-
--- The default approval notifications are message templates (001's ClPOApprovers saves the
--- e-mail and SMS texts in them), not flags.
-ALTER TABLE [dbo].[tblApprovalsNotifications] ALTER COLUMN [NotificationSMS] nvarchar(max) NULL
-GO
-ALTER TABLE [dbo].[tblApprovalsNotifications] ALTER COLUMN [NotificationEMAIL] nvarchar(max) NULL
-GO
-
--- An item's sales targets by period (the inventory browser's targets tab, 012 BrowserInvService).
-CREATE TABLE [dbo].[tblInvSalesTargets] (
-    [strPartNumber] nvarchar(100) NOT NULL PRIMARY KEY,
-    [decPeriod1] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod2] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod3] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod4] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod5] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod6] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod7] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod8] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod9] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod10] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod11] decimal(19,4) NULL DEFAULT 0,
-    [decPeriod12] decimal(19,4) NULL DEFAULT 0
-)
-GO

@@ -15,7 +15,7 @@ namespace Palladium.Views.Inventory
         /// Running sum for the custom total summaries of both the sales order and stock aging
         /// grids. Each Start resets it and each Finalize reads it.
         /// </summary>
-        public double TotalAmount;
+        public decimal TotalAmount;
         #endregion
 
         #region Constructor
@@ -75,7 +75,7 @@ namespace Palladium.Views.Inventory
                     // Only the TotalInclVat item is accumulated. A row that is not an
                     // InvSalesQuoteTabCustomEntity adds zero rather than throwing.
                     if (galleryItem.FieldName == "TotalInclVat")
-                        TotalAmount = TotalAmount + (entity == null ? 0 : entity.TotalInclVat);
+                        TotalAmount = TotalAmount + (entity == null ? 0 : System.Convert.ToDecimal(entity.TotalInclVat, System.Globalization.CultureInfo.InvariantCulture));
                 }
 
                 if (e.SummaryProcess == CustomSummaryProcess.Finalize)

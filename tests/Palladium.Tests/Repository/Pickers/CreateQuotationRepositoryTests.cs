@@ -81,5 +81,18 @@ namespace Palladium.Tests.Repository.Pickers
             Assert.Equal("Success", await db.RemoveQuotationDocument("ANN", "", "C1", "WQ1", false));
             Assert.Null(await db.GetQuotationFromCode("WQ1"));
         }
+
+        [Fact]
+        public async Task JobReportsShowTheInvoiceJobsRevenueCostAndEstimate()
+        {
+            await new CreateQuotationDB().RecordInvoice(Document("IJB7", WSTransactionType.InvoiceJob, 3));
+            var reports = new JobProfitabilityReportDB();
+
+            var job = (await reports.GetJobProfitabilityReportData("C1", "SI1", Day, Day, true)).Single();
+            Assert.Equal(("IJB7", "Cash Customer", 60m, 150m), (job.JobNumber, job.CustomerDesc, job.Revenue, job.Cost));
+            Assert.Empty(await reports.GetJobProfitabilityReportData("C2", "", Day, Day, true));
+            var variance = (await reports.GetJobCostVarianceReportData("C1", "", Day, Day, false)).Single();
+            Assert.Equal(("OIL", 3m, 150m, 0m), (variance.PartNumber, variance.EstimatedQty, variance.EstimatedCost, variance.ActualQty));
+        }
     }
 }

@@ -66,7 +66,9 @@ namespace Palladium.Tests.Repository.Pickers
             Assert.Empty(await new SalesDocPickerDB().GetSalesOrderConvertDetails("SO1"));
             Assert.Equal(new[] { "SO2" }, (await List(SalesDocPickerTypeToFind.ConvertDocument, 0)).Select(d => d.DocumentNumber));
             Assert.Equal(new[] { "SO2", "SO1" }, (await List(SalesDocPickerTypeToFind.SalesOrder, 1)).Select(d => d.DocumentNumber));
+            await sales.ProcessInvoice(Order(ARSalesType.CreditNote, "RET1", 1));
             Assert.Equal(new[] { "INV2", "INV1" }, (await List(SalesDocPickerTypeToFind.Invoice, 0)).Select(d => d.DocumentNumber));
+            Assert.Equal(new[] { "RET1" }, (await List(SalesDocPickerTypeToFind.CreditNote, 0)).Select(d => d.DocumentNumber));
             Assert.Equal(new[] { "QU1" }, (await new SalesDocPickerDB().GetSalesDocumentList("", "", (int)SalesDocPickerTypeToFind.Quote, 0, Day, Day, 0, false, false, false, "SHOP", 0, "", "QU", false, "ANN", false)).Select(d => d.DocumentNumber));
         }
     }

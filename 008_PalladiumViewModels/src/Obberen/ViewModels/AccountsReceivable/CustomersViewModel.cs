@@ -1,9 +1,8 @@
 namespace Palladium.ViewModels.AccountsReceivable {
     using Palladium.Common;
-    using Palladium.Common.Classes;
     using Palladium.Common.Enums;
     using Palladium.Common.Helpers;
-    using Palladium.Common.Helpers.BarChartCollection;
+    using static Palladium.Common.Helpers.BarChartCollection;
     using Palladium.DataAccess.Repository;
     using Palladium.DataAccess.Repository.AccountsReceivable;
     using Palladium.DataAccess.Repository.ControlPanel;
@@ -163,7 +162,6 @@ namespace Palladium.ViewModels.AccountsReceivable {
             }
         }
 
-        private ObservableCollection<PriceDataEntity> _allPriceList;
 
         private ObservableCollection<UtilitySalesPersonEntity> _allSalesPersons;
         public ObservableCollection<UtilitySalesPersonEntity> AllSalesPersons {
@@ -236,31 +234,6 @@ namespace Palladium.ViewModels.AccountsReceivable {
             }
         }
 
-        private ValueBasedEntity _selectedContractPricingCombo;
-        private TradeDiscountMatrixEntity _selectedTradeDiscountMatrixCombo;
-        private UtilitySalesPersonEntity _selectedSalesPersonsCombo;
-        private string _selectedDeliveryMethodsCombo;
-        private PriceDataEntity _selectedPriceListCombo;
-        private DepartmentEntity _selectedDepartmentsCombo;
-        private CurrencyEntity _selectedCurrencyCombo;
-        /// <summary>
-        /// Two currency selections are kept in separate fields and can differ.
-        /// </summary>
-        private CurrencyEntity _selectedCurrencyCodeCombo;
-        private TermEntity _selectedTermsCombo;
-        private TaxCodeEntity _selectedTaxCodesCombo;
-        /// <summary>
-        /// Each tax code selection has a matching hidden selection field, and withholding tax codes
-        /// have their own pair, so up to four tax codes can be held at once.
-        /// </summary>
-        private TaxCodeEntity _selectedTaxCodesHiddenCombo;
-        private TaxCodeEntity _selectedWTTaxCodesCombo;
-        private TaxCodeEntity _selectedWTTaxCodesHiddenCombo;
-        private UtilityCustomerCatEntity _selectedCustCategoriesCombo;
-        private TenderTypesEntity _selectedTenderTypesCombo;
-        private FormDocsEntity _selectedInvDocFormCombo;
-        private FormDocsEntity _selectedOrdDocFormCombo;
-        private CustomerEntity _selectedCustomerEntity;
 
         private CustomerDB _customerDB;
         private CompanyOptionsDB _companyOptionsDB;
@@ -280,12 +253,8 @@ namespace Palladium.ViewModels.AccountsReceivable {
         private BudgetsTargetsDB _budgetsTargetsDB;
         private GetCustomerDataSetEntity getCustomerDataSetEntity;
 
-        private bool _isInActive;
-        private bool _isBPToolsMode;
 
-        private string _searchText;
 
-        private bool _isAddAnotherBtnVisible;
 
         private ObservableCollection<DelMethodEnum> _delMethods;
         public ObservableCollection<DelMethodEnum> DelMethods {
@@ -316,52 +285,22 @@ namespace Palladium.ViewModels.AccountsReceivable {
             }
         }
 
-        private ObservableCollection<string> _delMethodsText;
 
-        private ObservableCollection<NAPrintMethod> _nAPrintMethods;
-        private NAPrintMethod _nAPrintMethod;
-        private ObservableCollection<string> _nAPrintMethodsText;
-        private string _nAPrintMethodText;
 
-        private ObservableCollection<CoOptEntity> _companyOptionsFields;
-        private OptionFieldsEntity _optionFields;
 
-        private ObservableCollection<ProvinceEntity> _allProvinces;
 
-        private ProvinceEntity _selectedProvince;
 
-        private ObservableCollection<CustomSalesPersonFEntity> _filesList;
 
-        private ObservableCollection<CustomSalesPersonFEntity> _selectedFiles;
 
-        private ObservableCollection<CustomerEntity> _linkedCustomerData;
 
-        private ObservableCollection<CustomerEntity> _selectedLinkedCustomerData;
 
-        private ObservableCollection<CustomerLocEntity> _allShippingLocations;
 
-        private ObservableCollection<InvCustomerEntity> _customerItemsEntities;
 
-        private CustomerLocEntity _selectedShippingLocation;
 
-        private InvCustomerEntity _selectedCustomerItem;
 
-        private string _customerName;
-        private string _customerNumber;
-        private bool _isCustomerNameVisible;
-        private bool _isUseCredControl;
 
         private CustomerTradingTimesDB _customerTradingTimesDB;
 
-        /// <summary>
-        /// Trading days and delivery days each have seven day flags, Sunday first. Each day also
-        /// has an enabled flag and a DateTime for the start and the end of the day's window.
-        /// </summary>
-        private bool _chkTradSun;
-        private bool _chkTradMon;
-        private bool _chkTradTue;
-        private bool _chkTradWed;
-        private bool _chkTradThu;
         private bool _chkTradFri;
         private bool _chkTradSat;
 
@@ -439,13 +378,7 @@ namespace Palladium.ViewModels.AccountsReceivable {
 
         private decimal _nudCreditLimit;
         private decimal _nudAPR;
-        private bool _isInvWorkflowNewChecked;
-        private bool _isInvWorkflowDAChecked;
-        private bool _isInvWorkflowSOChecked;
 
-        private string _lastUpdatedLabel;
-        private DateTime _limitOverrideExpiryDate;
-        private bool _isTendorTypeComboEnable;
         private string _deptGroupToolTip;
         private string _salesPersonGroupToolTip;
         private bool _isLinkedInCmdEnable;
@@ -575,80 +508,12 @@ namespace Palladium.ViewModels.AccountsReceivable {
         private decimal _budget2;
         private decimal _budget3;
         private decimal _budget4;
-        private decimal _budget5;
-        private decimal _budget6;
-        private decimal _budget7;
-        private decimal _budget8;
-        private decimal _budget9;
-        private decimal _budget10;
-        private decimal _budget11;
-        private decimal _budget12;
 
-        private bool _isPanelBudgetEnable;
-        private bool _isChkForTargetPanel;
-        private ObservableCollection<string> _wTExempt;
-        private string _selectedWTExempt;
 
-        private ObservableCollection<string> _exempt;
-        private string _selectedExempt;
 
-        private decimal _tradeDiscPerc;
-        private string _street2Text;
-        private string _faxText;
-        private string _mobileNumber;
-        private bool _isCustomerNameEnabled;
 
-        private DelMethodEnum _selectedDelMethod;
-        private string _selectedDelMethodText;
-        private bool _isChkICreditHold;
-        private bool _isSendEmailEnable;
-        private string _contactText;
-        private string _notesText;
-        private bool _isChkBackordersWarning;
-        private bool _isChkBackordersCancel;
         private string _rSTTerminalSyncText;
-        private string _contact2Text;
-        private string _suburbText;
-        /// <summary>
-        /// Both navigation buttons start hidden.
-        /// </summary>
-        private bool _isNextVisible = false;
-        private bool _isPreviousVisible = false;
-        private string _emailText;
-        private bool _isChkInActive;
-        private decimal _historyAmount;
-        private decimal _historyAmountForeign;
-        private string _emailInvoiceText;
-        private string _emailStatementsText;
-        private string _emailOQText;
-        private string _vatRegText;
-        private string _contact1Text;
-        private bool _isWebSiteCmdEnable;
-        private string _webSiteText;
-        /// <summary>
-        /// Sales history is kept in four collections: the shown list, a copy, newly added rows and
-        /// the rows from the database. Each is a separate field, so the shown list does not follow
-        /// the others unless they share an instance.
-        /// </summary>
-        private ObservableCollection<CustomerInvoice> _salesHistoryEntity;
-        private ObservableCollection<CustomerInvoice> _salesHistoryEntityCopy;
-        private ObservableCollection<CustomerInvoice> _salesHistoryEntityNewAdded;
-        private ObservableCollection<CustomerInvoice> _salesHistoryEntityDB;
-        private CustomerInvoice _selectedSalesHistory;
-        private CustomerInvoice _selectedSalesHistoryCopy;
-        private decimal _totalHistory;
-        private decimal _totalFHistory;
 
-        private string _chartFooter;
-        private bool _isTrendsTabVisible;
-        private PointsCollectionBarChart _pointsCollectionBarChart;
-        private string _xAxisValue;
-        private bool _isCustomerRenumberEnable;
-        private bool _isCustomerRenumberVisible;
-        private string _customerRenumberTitle;
-        private string _customerRenumberNumber;
-        private string _customerRenumberRename;
-        private string _nationalAccountLabel;
         #endregion
 
         #region VARIABLES
@@ -687,11 +552,8 @@ namespace Palladium.ViewModels.AccountsReceivable {
         public InventoryPickerViewModel InventoryPickerViewModelObj;
         #endregion
 
-        private bool _isForeignHistoryVisible;
 
-        private decimal _nudCreditLimitOverride;
 
-        private string _profitCenters;
         public CenterPickerViewModel CenterPickerViewModelObj;
         /// <summary>
         /// Null while no center has been picked.
@@ -700,19 +562,10 @@ namespace Palladium.ViewModels.AccountsReceivable {
         public bool Used;
         public bool IsFromCustPicker;
 
-        private bool _isExcludeFromCommission;
-        private bool _isSalesPersonGroupToolTipVisible;
-        private bool _isMaskUsedForCustomerNumber;
 
         private string _importLabel;
-        private bool _isWithholdChkBoxEnable;
 
 
-        /// <summary>
-        /// The raw image bytes are held apart from the BitmapImage that is bound for display.
-        /// </summary>
-        private byte[] _customerImg;
-        private BitmapImage _customerImgTobind;
 
         private bool _isFromPOS;
     }
