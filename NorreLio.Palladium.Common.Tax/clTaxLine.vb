@@ -54,13 +54,11 @@ Public Class clTaxDetailLine
     End Property
 
     ''' <summary>The tax amount: the one entered by hand, or the rate on the line's amount before tax (2 decimals).</summary>
-    Public ReadOnly Property ReturnTaxAmount As Decimal
-        Get
-            If decManualTax.HasValue Then Return decManualTax.Value
-            If Status <> modTxFunctions.PL_TaxStatus.Taxable Then Return 0D
-            Return Math.Round(oLine.AmountBeforeTax * Rate / 100D, 2, MidpointRounding.AwayFromZero)
-        End Get
-    End Property
+    Public Function ReturnTaxAmount() As Decimal
+        If decManualTax.HasValue Then Return decManualTax.Value
+        If Status <> modTxFunctions.PL_TaxStatus.Taxable Then Return 0D
+        Return Math.Round(oLine.AmountBeforeTax * Rate / 100D, 2, MidpointRounding.AwayFromZero)
+    End Function
 
 End Class
 

@@ -156,7 +156,7 @@ namespace Palladium.BusinessService
         /// <summary>The locations a user may sell from, with how many users each is secured to.</summary>
         public IEnumerable<InvLocEntity> GetInvoiceLocations(string userName)
         {
-            return Query<InvLocEntity>("SELECT tblInvLoc.strLocName, tblInvLoc.strDesc, CAST(tblInvLoc.bitCustSale AS nvarchar(5)) AS CustSale, CAST(tblInvLoc.bitCustReturn AS nvarchar(5)) AS CustReturn, ISNULL((SELECT COUNT(strUserName) FROM tblInvLocSec WHERE tblInvLocSec.strLocName = tblInvLoc.strLocName), 0) AS LocationCount, ISNULL(tblInvLocSec.strUserName, '') AS strUserName " +
+            return Query<InvLocEntity>("SELECT tblInvLoc.strLocName, tblInvLoc.strDesc, ISNULL(tblInvLoc.bitCustSale, 0) AS CustSale, ISNULL(tblInvLoc.bitCustReturn, 0) AS CustReturn, ISNULL((SELECT COUNT(strUserName) FROM tblInvLocSec WHERE tblInvLocSec.strLocName = tblInvLoc.strLocName), 0) AS LocationCount, ISNULL(tblInvLocSec.strUserName, '') AS strUserName " +
                 "FROM tblInvLoc LEFT JOIN tblInvLocSec ON tblInvLoc.strLocName = tblInvLocSec.strLocName AND tblInvLocSec.strUserName = @SQUserName ORDER BY tblInvLoc.strLocName", new { SQUserName = userName });
         }
 

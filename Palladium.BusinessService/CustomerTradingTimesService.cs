@@ -28,8 +28,8 @@ namespace Palladium.BusinessService
             return count;
         }
 
-        // The hours are kept as times of day on 1900-01-01 and carried back on the entity's dates.
-        private static DateTime TimeOnDay(DateTime time) => new DateTime(1900, 1, 1).Add(time.TimeOfDay);
+        // The hours are kept as times of day on 1900-01-01 and carried back as times of day.
+        private static DateTime TimeOnDay(TimeSpan time) => new DateTime(1900, 1, 1).Add(time);
 
         private static List<CustomerTradingTimesEntity> Rows(DataTable table)
         {
@@ -38,8 +38,8 @@ namespace Palladium.BusinessService
             {
                 CustName = r["strCustName"] as string,
                 Day = r["strDay"] as string,
-                FromTime = DateTime.MinValue.Add(Time(r["dteFromTime"])),
-                ToTime = DateTime.MinValue.Add(Time(r["dteToTime"])),
+                FromTime = Time(r["dteFromTime"]),
+                ToTime = Time(r["dteToTime"]),
                 EnqType = r["strEnqType"] as string,
                 IsEnabled = r["bitEnabled"] is bool enabled && enabled
             }).ToList();

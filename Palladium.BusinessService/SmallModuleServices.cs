@@ -137,8 +137,8 @@ namespace Palladium.BusinessService.AccountsReceivable
             return Query<InvEntity>("SELECT strPartNumber, strDesc, intType, strStockUnit, strSellUnit, bitInvSerialType AS IsSerialType, bitInactive AS IsInactive, strBarCode, strBarCode2 FROM tblInv ORDER BY strPartNumber");
         }
 
-        /// <summary>The customer's name when such a customer exists, else "".</summary>
-        public string GetCustomerName(string customerId) => Scalar<string>("SELECT strCustName FROM tblCustomers WHERE strCustName = @SQCustID", new { SQCustID = customerId }) ?? string.Empty;
+        /// <summary>The customer's name (strCustDesc, as 001 frmSalesItemImport shows it) when such a customer exists, else "".</summary>
+        public string GetCustomerName(string customerId) => Scalar<string>("SELECT strCustDesc FROM tblCustomers WHERE strCustName = @SQCustID", new { SQCustID = customerId }) ?? string.Empty;
     }
 }
 

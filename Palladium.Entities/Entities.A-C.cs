@@ -133,14 +133,14 @@ namespace Palladium.Entities
         public string Description { get => _description; set => Set(ref _description, value); }
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -1009,8 +1009,8 @@ namespace Palladium.Entities
         public string EmailId { get => _emailId; set => Set(ref _emailId, value); }
         private int _cRMActionUpdateFlag;
         public int CRMActionUpdateFlag { get => _cRMActionUpdateFlag; set => Set(ref _cRMActionUpdateFlag, value); }
-        private DateTime _createdDate;
-        public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
+        private DateTime? _createdDate;
+        public DateTime? CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private string _activityName;
         public string ActivityName { get => _activityName; set => Set(ref _activityName, value); }
         private string _signText;
@@ -1055,8 +1055,8 @@ namespace Palladium.Entities
         public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _activityStatus;
         public string ActivityStatus { get => _activityStatus; set => Set(ref _activityStatus, value); }
-        private DateTime _activityDueDate;
-        public DateTime ActivityDueDate { get => _activityDueDate; set => Set(ref _activityDueDate, value); }
+        private DateTime? _activityDueDate;
+        public DateTime? ActivityDueDate { get => _activityDueDate; set => Set(ref _activityDueDate, value); }
         private string _vendorNumber;
         public string VendorNumber { get => _vendorNumber; set => Set(ref _vendorNumber, value); }
         private string _inventoryItemNumber;
@@ -1079,8 +1079,8 @@ namespace Palladium.Entities
         public string ActivityPriority { get => _activityPriority; set => Set(ref _activityPriority, value); }
         private bool _isNotifyOwnerofActions;
         public bool IsNotifyOwnerofActions { get => _isNotifyOwnerofActions; set => Set(ref _isNotifyOwnerofActions, value); }
-        private byte _transactionType;
-        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
+        private string _transactionType;
+        public string TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
         private ObservableCollection<string> _fileList;
         public ObservableCollection<string> FileList { get => _fileList; set => Set(ref _fileList, value); }
         private bool _isNotifyGroupofActivity;
@@ -1135,8 +1135,8 @@ namespace Palladium.Entities
         public string UpdatedUser { get => _updatedUser; set => Set(ref _updatedUser, value); }
         private DateTime _createdDate;
         public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
-        private string _unAssignedUserCount;
-        public string UnAssignedUserCount { get => _unAssignedUserCount; set => Set(ref _unAssignedUserCount, value); }
+        private int _unAssignedUserCount;
+        public int UnAssignedUserCount { get => _unAssignedUserCount; set => Set(ref _unAssignedUserCount, value); }
         private DateTime _updatedDate;
         public DateTime UpdatedDate { get => _updatedDate; set => Set(ref _updatedDate, value); }
         private DateTime _notificationReadDate;
@@ -1619,8 +1619,8 @@ namespace Palladium.Entities
         public bool HighPriority { get => _highPriority; set => Set(ref _highPriority, value); }
         private bool _airAllowDocumentCrediting;
         public bool AirAllowDocumentCrediting { get => _airAllowDocumentCrediting; set => Set(ref _airAllowDocumentCrediting, value); }
-        private string _pOSOfflinePeriod;
-        public string POSOfflinePeriod { get => _pOSOfflinePeriod; set => Set(ref _pOSOfflinePeriod, value); }
+        private int _pOSOfflinePeriod;
+        public int POSOfflinePeriod { get => _pOSOfflinePeriod; set => Set(ref _pOSOfflinePeriod, value); }
         private bool _aRReceiptsOnSalesOrder;
         public bool ARReceiptsOnSalesOrder { get => _aRReceiptsOnSalesOrder; set => Set(ref _aRReceiptsOnSalesOrder, value); }
         private bool _projDelAdvice;
@@ -1785,8 +1785,8 @@ namespace Palladium.Entities
         public string CapexDeptBudget { get => _capexDeptBudget; set => Set(ref _capexDeptBudget, value); }
         private string _dAAccrualProcessing;
         public string DAAccrualProcessing { get => _dAAccrualProcessing; set => Set(ref _dAAccrualProcessing, value); }
-        private string _aRConfirmDelDtOnSaleDoc;
-        public string ARConfirmDelDtOnSaleDoc { get => _aRConfirmDelDtOnSaleDoc; set => Set(ref _aRConfirmDelDtOnSaleDoc, value); }
+        private int _aRConfirmDelDtOnSaleDoc;
+        public int ARConfirmDelDtOnSaleDoc { get => _aRConfirmDelDtOnSaleDoc; set => Set(ref _aRConfirmDelDtOnSaleDoc, value); }
         private bool _isPODRequired;
         public bool IsPODRequired { get => _isPODRequired; set => Set(ref _isPODRequired, value); }
         private int _refChk;
@@ -3369,10 +3369,10 @@ namespace Palladium.Entities
         public DateTime Tfrom { get => _tfrom; set => Set(ref _tfrom, value); }
         private DateTime _tto;
         public DateTime Tto { get => _tto; set => Set(ref _tto, value); }
-        private DateTime _fromTime;
-        public DateTime FromTime { get => _fromTime; set => Set(ref _fromTime, value); }
-        private DateTime _toTime;
-        public DateTime ToTime { get => _toTime; set => Set(ref _toTime, value); }
+        private TimeSpan _fromTime;
+        public TimeSpan FromTime { get => _fromTime; set => Set(ref _fromTime, value); }
+        private TimeSpan _toTime;
+        public TimeSpan ToTime { get => _toTime; set => Set(ref _toTime, value); }
         private string _enqType;
         public string EnqType { get => _enqType; set => Set(ref _enqType, value); }
         private string _custName;

@@ -563,8 +563,8 @@ namespace Palladium.Entities
     {
         private decimal _amount;
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
-        private int _count;
-        public int Count { get => _count; set => Set(ref _count, value); }
+        private decimal _count;
+        public decimal Count { get => _count; set => Set(ref _count, value); }
         private decimal _demon;
         public decimal Demon { get => _demon; set => Set(ref _demon, value); }
         private string _denomName;
@@ -1210,8 +1210,8 @@ namespace Palladium.Entities
         public string Name { get => _name; set => Set(ref _name, value); }
         private bool _docDefault;
         public bool DocDefault { get => _docDefault; set => Set(ref _docDefault, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private PL_INV_SO_DocType _type;
+        public PL_INV_SO_DocType Type { get => _type; set => Set(ref _type, value); }
         private string _printer;
         public string Printer { get => _printer; set => Set(ref _printer, value); }
         private string _form;

@@ -54,6 +54,13 @@ namespace Palladium.Entities
             _imageByte = imageByte;
         }
 
+        public ImageDataEntity(byte[] imageByte, bool isDefaultImage, int imageID)
+        {
+            _imageByte = imageByte;
+            _isDefaultImage = isDefaultImage;
+            _imageID = imageID;
+        }
+
         private int _imageID;
         public int ImageID { get => _imageID; set => Set(ref _imageID, value); }
         private byte[] _imageByte;
@@ -64,10 +71,10 @@ namespace Palladium.Entities
 
     public partial class ImportCombinedPriceListEntity : BaseEntity
     {
-        private string _combinedPriceListEntityExcel;
-        public string CombinedPriceListEntityExcel { get => _combinedPriceListEntityExcel; set => Set(ref _combinedPriceListEntityExcel, value); }
-        private DateTime _priceListsByDate;
-        public DateTime PriceListsByDate { get => _priceListsByDate; set => Set(ref _priceListsByDate, value); }
+        private System.Data.DataTable _combinedPriceListEntityExcel;
+        public System.Data.DataTable CombinedPriceListEntityExcel { get => _combinedPriceListEntityExcel; set => Set(ref _combinedPriceListEntityExcel, value); }
+        private PriceListsByDateEntity _priceListsByDate;
+        public PriceListsByDateEntity PriceListsByDate { get => _priceListsByDate; set => Set(ref _priceListsByDate, value); }
         private string _priceUnit;
         public string PriceUnit { get => _priceUnit; set => Set(ref _priceUnit, value); }
     }
@@ -808,12 +815,12 @@ namespace Palladium.Entities
         public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private string _custSale;
-        public string CustSale { get => _custSale; set => Set(ref _custSale, value); }
+        private bool _custSale;
+        public bool CustSale { get => _custSale; set => Set(ref _custSale, value); }
         private int _locationCount;
         public int LocationCount { get => _locationCount; set => Set(ref _locationCount, value); }
-        private string _custReturn;
-        public string CustReturn { get => _custReturn; set => Set(ref _custReturn, value); }
+        private bool _custReturn;
+        public bool CustReturn { get => _custReturn; set => Set(ref _custReturn, value); }
         private string _desc;
         public string Desc { get => _desc; set => Set(ref _desc, value); }
     }
@@ -2280,8 +2287,8 @@ namespace Palladium.Entities
         public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
         private int _revisionNumber;
         public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
-        private List<DateTime> _revisionDate;
-        public List<DateTime> RevisionDate { get => _revisionDate; set => Set(ref _revisionDate, value); }
+        private DateTime _revisionDate;
+        public DateTime RevisionDate { get => _revisionDate; set => Set(ref _revisionDate, value); }
         private int _transactionFieldID;
         public int TransactionFieldID { get => _transactionFieldID; set => Set(ref _transactionFieldID, value); }
         private string _invDocID;
@@ -2298,8 +2305,8 @@ namespace Palladium.Entities
         public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
         private string _custName;
         public string CustName { get => _custName; set => Set(ref _custName, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
         private string _addInfo;
@@ -3729,8 +3736,8 @@ namespace Palladium.Entities
         public decimal TotalWeight { get => _totalWeight; set => Set(ref _totalWeight, value); }
         private decimal _totalVolWeight;
         public decimal TotalVolWeight { get => _totalVolWeight; set => Set(ref _totalVolWeight, value); }
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private bool _isForeign;
         public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private decimal _subTotal;

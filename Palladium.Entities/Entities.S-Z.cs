@@ -433,8 +433,8 @@ namespace Palladium.Entities
         public decimal MinTaxAmount { get => _minTaxAmount; set => Set(ref _minTaxAmount, value); }
         private decimal _qtyFromReqvisition;
         public decimal QtyFromReqvisition { get => _qtyFromReqvisition; set => Set(ref _qtyFromReqvisition, value); }
-        private decimal _cashPrice;
-        public decimal CashPrice { get => _cashPrice; set => Set(ref _cashPrice, value); }
+        private decimal? _cashPrice;
+        public decimal? CashPrice { get => _cashPrice; set => Set(ref _cashPrice, value); }
         private string _sODocNum;
         public string SODocNum { get => _sODocNum; set => Set(ref _sODocNum, value); }
         private bool _isSOToSI;
@@ -2490,8 +2490,8 @@ namespace Palladium.Entities
     {
         private bool _isChecked;
         public bool IsChecked { get => _isChecked; set => Set(ref _isChecked, value); }
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private string _id;
+        public string Id { get => _id; set => Set(ref _id, value); }
         private int _level;
         public int Level { get => _level; set => Set(ref _level, value); }
         private string _title;
@@ -2502,8 +2502,8 @@ namespace Palladium.Entities
         public string TabName { get => _tabName; set => Set(ref _tabName, value); }
         private bool _customCube;
         public bool CustomCube { get => _customCube; set => Set(ref _customCube, value); }
-        private int _parentId;
-        public int ParentId { get => _parentId; set => Set(ref _parentId, value); }
+        private string _parentId;
+        public string ParentId { get => _parentId; set => Set(ref _parentId, value); }
         private string _group;
         public string Group { get => _group; set => Set(ref _group, value); }
     }
@@ -2592,8 +2592,8 @@ namespace Palladium.Entities
         public Guid SessionID { get => _sessionID; set => Set(ref _sessionID, value); }
         private int? _aRDept;
         public int? ARDept { get => _aRDept; set => Set(ref _aRDept, value); }
-        private int _aPDept;
-        public int APDept { get => _aPDept; set => Set(ref _aPDept, value); }
+        private int? _aPDept;
+        public int? APDept { get => _aPDept; set => Set(ref _aPDept, value); }
         private bool _mustChange;
         public bool MustChange { get => _mustChange; set => Set(ref _mustChange, value); }
         private bool _aRSOAdjAllowed;
@@ -3106,58 +3106,58 @@ namespace Palladium.Entities
 
     public partial class UserStatasticsEntity : BaseEntity
     {
-        private string _journalEntUserCount;
-        public string JournalEntUserCount { get => _journalEntUserCount; set => Set(ref _journalEntUserCount, value); }
-        private string _journalEntAllCount;
-        public string JournalEntAllCount { get => _journalEntAllCount; set => Set(ref _journalEntAllCount, value); }
-        private string _journalCBUserCount;
-        public string JournalCBUserCount { get => _journalCBUserCount; set => Set(ref _journalCBUserCount, value); }
-        private string _journalCBAllCount;
-        public string JournalCBAllCount { get => _journalCBAllCount; set => Set(ref _journalCBAllCount, value); }
-        private string _orderDocQUserCount;
-        public string OrderDocQUserCount { get => _orderDocQUserCount; set => Set(ref _orderDocQUserCount, value); }
-        private string _orderDocQAllCount;
-        public string OrderDocQAllCount { get => _orderDocQAllCount; set => Set(ref _orderDocQAllCount, value); }
-        private string _orderUserCount;
-        public string OrderUserCount { get => _orderUserCount; set => Set(ref _orderUserCount, value); }
-        private string _orderAllCount;
-        public string OrderAllCount { get => _orderAllCount; set => Set(ref _orderAllCount, value); }
-        private string _orderUserCount1;
-        public string OrderUserCount1 { get => _orderUserCount1; set => Set(ref _orderUserCount1, value); }
-        private string _orderAllCount1;
-        public string OrderAllCount1 { get => _orderAllCount1; set => Set(ref _orderAllCount1, value); }
-        private string _delAdvUserCount;
-        public string DelAdvUserCount { get => _delAdvUserCount; set => Set(ref _delAdvUserCount, value); }
-        private string _delAdvAllCount;
-        public string DelAdvAllCount { get => _delAdvAllCount; set => Set(ref _delAdvAllCount, value); }
-        private string _invoiceUserCount;
-        public string InvoiceUserCount { get => _invoiceUserCount; set => Set(ref _invoiceUserCount, value); }
-        private string _invoiceAllCount;
-        public string InvoiceAllCount { get => _invoiceAllCount; set => Set(ref _invoiceAllCount, value); }
-        private string _custPayUserCount;
-        public string CustPayUserCount { get => _custPayUserCount; set => Set(ref _custPayUserCount, value); }
-        private string _custPayAllCount;
-        public string CustPayAllCount { get => _custPayAllCount; set => Set(ref _custPayAllCount, value); }
-        private string _orderDocPUserCount;
-        public string OrderDocPUserCount { get => _orderDocPUserCount; set => Set(ref _orderDocPUserCount, value); }
-        private string _orderDocPAllCount;
-        public string OrderDocPAllCount { get => _orderDocPAllCount; set => Set(ref _orderDocPAllCount, value); }
-        private string _orderDocUserCount;
-        public string OrderDocUserCount { get => _orderDocUserCount; set => Set(ref _orderDocUserCount, value); }
-        private string _orderDocAllCount;
-        public string OrderDocAllCount { get => _orderDocAllCount; set => Set(ref _orderDocAllCount, value); }
-        private string _orderDocPGUserCount;
-        public string OrderDocPGUserCount { get => _orderDocPGUserCount; set => Set(ref _orderDocPGUserCount, value); }
-        private string _orderDocPGAllCount;
-        public string OrderDocPGAllCount { get => _orderDocPGAllCount; set => Set(ref _orderDocPGAllCount, value); }
-        private string _invDocUserCount;
-        public string InvDocUserCount { get => _invDocUserCount; set => Set(ref _invDocUserCount, value); }
-        private string _invDocAllCount;
-        public string InvDocAllCount { get => _invDocAllCount; set => Set(ref _invDocAllCount, value); }
-        private string _vendUserCount;
-        public string VendUserCount { get => _vendUserCount; set => Set(ref _vendUserCount, value); }
-        private string _vendAllCount;
-        public string VendAllCount { get => _vendAllCount; set => Set(ref _vendAllCount, value); }
+        private int _journalEntUserCount;
+        public int JournalEntUserCount { get => _journalEntUserCount; set => Set(ref _journalEntUserCount, value); }
+        private int _journalEntAllCount;
+        public int JournalEntAllCount { get => _journalEntAllCount; set => Set(ref _journalEntAllCount, value); }
+        private int _journalCBUserCount;
+        public int JournalCBUserCount { get => _journalCBUserCount; set => Set(ref _journalCBUserCount, value); }
+        private int _journalCBAllCount;
+        public int JournalCBAllCount { get => _journalCBAllCount; set => Set(ref _journalCBAllCount, value); }
+        private int _orderDocQUserCount;
+        public int OrderDocQUserCount { get => _orderDocQUserCount; set => Set(ref _orderDocQUserCount, value); }
+        private int _orderDocQAllCount;
+        public int OrderDocQAllCount { get => _orderDocQAllCount; set => Set(ref _orderDocQAllCount, value); }
+        private int _orderUserCount;
+        public int OrderUserCount { get => _orderUserCount; set => Set(ref _orderUserCount, value); }
+        private int _orderAllCount;
+        public int OrderAllCount { get => _orderAllCount; set => Set(ref _orderAllCount, value); }
+        private int _orderUserCount1;
+        public int OrderUserCount1 { get => _orderUserCount1; set => Set(ref _orderUserCount1, value); }
+        private int _orderAllCount1;
+        public int OrderAllCount1 { get => _orderAllCount1; set => Set(ref _orderAllCount1, value); }
+        private int _delAdvUserCount;
+        public int DelAdvUserCount { get => _delAdvUserCount; set => Set(ref _delAdvUserCount, value); }
+        private int _delAdvAllCount;
+        public int DelAdvAllCount { get => _delAdvAllCount; set => Set(ref _delAdvAllCount, value); }
+        private int _invoiceUserCount;
+        public int InvoiceUserCount { get => _invoiceUserCount; set => Set(ref _invoiceUserCount, value); }
+        private int _invoiceAllCount;
+        public int InvoiceAllCount { get => _invoiceAllCount; set => Set(ref _invoiceAllCount, value); }
+        private int _custPayUserCount;
+        public int CustPayUserCount { get => _custPayUserCount; set => Set(ref _custPayUserCount, value); }
+        private int _custPayAllCount;
+        public int CustPayAllCount { get => _custPayAllCount; set => Set(ref _custPayAllCount, value); }
+        private int _orderDocPUserCount;
+        public int OrderDocPUserCount { get => _orderDocPUserCount; set => Set(ref _orderDocPUserCount, value); }
+        private int _orderDocPAllCount;
+        public int OrderDocPAllCount { get => _orderDocPAllCount; set => Set(ref _orderDocPAllCount, value); }
+        private int _orderDocUserCount;
+        public int OrderDocUserCount { get => _orderDocUserCount; set => Set(ref _orderDocUserCount, value); }
+        private int _orderDocAllCount;
+        public int OrderDocAllCount { get => _orderDocAllCount; set => Set(ref _orderDocAllCount, value); }
+        private int _orderDocPGUserCount;
+        public int OrderDocPGUserCount { get => _orderDocPGUserCount; set => Set(ref _orderDocPGUserCount, value); }
+        private int _orderDocPGAllCount;
+        public int OrderDocPGAllCount { get => _orderDocPGAllCount; set => Set(ref _orderDocPGAllCount, value); }
+        private int _invDocUserCount;
+        public int InvDocUserCount { get => _invDocUserCount; set => Set(ref _invDocUserCount, value); }
+        private int _invDocAllCount;
+        public int InvDocAllCount { get => _invDocAllCount; set => Set(ref _invDocAllCount, value); }
+        private int _vendUserCount;
+        public int VendUserCount { get => _vendUserCount; set => Set(ref _vendUserCount, value); }
+        private int _vendAllCount;
+        public int VendAllCount { get => _vendAllCount; set => Set(ref _vendAllCount, value); }
     }
 
     public partial class UtilityAccountEntity : BaseEntity

@@ -1124,7 +1124,7 @@ namespace Palladium.ViewModels
                 this.CustLabel = "Customer";
                 // The lookup uses the sales invoice module type, even though this screen shows a
                 // delivery advice.
-                int module = (int)ModuleType.SalesInvoice;
+                int module = (int)Palladium.Common.Enums.AssetEnums.ModuleType.SalesInvoice;
                 this.Title = "Delivery Advice Revision";
                 this.DocNumber = this.DocNum;
                 this.RevisionNumber = this.RevNumber.ToString();

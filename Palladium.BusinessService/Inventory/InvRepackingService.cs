@@ -105,7 +105,7 @@ namespace Palladium.BusinessService.Inventory
             }
             catch (Exception ex)
             {
-                helper.ExceptionData = ex.Message;
+                helper.ExceptionData = ex;
             }
             return helper;
         }

@@ -543,13 +543,6 @@ namespace Palladium.Common.Enums
         Decrease = 1,
     }
 
-    public enum CentersAlloc
-    {
-        EventOpenCentersAllocations = 0,
-        EventOpenCentersAllocMenu = 1,
-        AllocateCenters = 2,
-    }
-
     public enum CentersAllocationType
     {
         [Description("Whole")]

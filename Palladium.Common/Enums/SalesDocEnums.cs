@@ -220,4 +220,11 @@ namespace Palladium.Common.Enums
         public const ARSalesType ChangeOrder = ARSalesType.ChangeOrder;
         public const ARSalesType CreditConverted = ARSalesType.CreditConverted;
     }
+
+    /// <summary>Where a line's moving average is kept (tblCoOpt GPCalcInvLevel): per location or the main location only.</summary>
+    public enum MALocationExLC
+    {
+        SameLocation = 0,
+        MainLocation = 1
+    }
 }

@@ -59,6 +59,14 @@ namespace Palladium.Common.Enums
 
     public static class CommonEnum
     {
+        /// <summary>A serial/lot line's state, as Palladium.Common.Enums.SerialLotStatus numbers it.</summary>
+        public enum SerialLotStatus
+        {
+            Assigned = 0,
+            New = 1,
+            Unassigned = 2
+        }
+
         public enum TypeOfItem
         {
             Stock = 1,
@@ -215,5 +223,66 @@ namespace Palladium.Common.Enums
         ReferenceNumber = 5,
         [Description("Total")]
         Total = 6
+    }
+
+    /// <summary>A POS drawer's states and the offline queue's entry for a drawer close (the sync reads it as DrawerActionTypeEnum.Closed).</summary>
+    public static class PoSEnums
+    {
+        public enum PosStates
+        {
+            Assigned = 0,
+            InUse = 1,
+            CashedOut = 2
+        }
+
+        public enum OfflineDocumentsType
+        {
+            CloseDrawer = 3
+        }
+    }
+
+    /// <summary>The offline queue's entry for a drawer assignment (DrawerActionTypeEnum.Assigned).</summary>
+    public enum PosActionTypes
+    {
+        PosAssign = 2
+    }
+
+    /// <summary>The POS sale grid's columns as its GridAfterEdit numbers them.</summary>
+    public enum SaleEntityField
+    {
+        PartNumber = 1,
+        Quantity = 4,
+        Price = 6,
+        Amount = 10
+    }
+
+    public enum EditActions
+    {
+        Description = 3,
+        Qty = 4,
+        Price = 6
+    }
+
+    /// <summary>The POS grid's discount column and the margin check run over a whole row.</summary>
+    public static class POSDashboardGrid
+    {
+        public const int CellDiscperc = 7;
+        public const int GridRowGroup = 8;
+    }
+
+    /// <summary>What an authorisation on a sales line allowed (the settings' ChangeType numbering).</summary>
+    public enum ARAuthorizationActionType
+    {
+        PriceOverridden = 0,
+        DiscountApplied = 1,
+        ReturnExceedsLimits = 3,
+        MarginOverridden = 9
+    }
+
+    /// <summary>tblOrderDoc.intDocType of the POS documents kept as orders.</summary>
+    public enum TransTypes
+    {
+        Order = 1,
+        Layby = 3
     }
 }

@@ -21,6 +21,9 @@ namespace Palladium.Common.Helpers
         /// <summary>The cell number with its digits only (CommonFunctions.StripCharsFromNumber).</summary>
         public static string StripCharsFromNumber(this string number) => CommonFunctions.StripCharsFromNumber(number);
 
+        /// <summary>The number an enumeration value stands for.</summary>
+        public static int ToInt(this System.Enum value) => System.Convert.ToInt32(value);
+
         /// <summary>The table's rows as a list of T (CommonFunctions.ConvertTo); the import screens call it on the sheet read.</summary>
         public static System.Collections.Generic.List<T> ConvertTo<T>(this System.Data.DataTable table, bool trimColumnNames, bool skipBlankRows) where T : new() => CommonFunctions.ConvertTo<T>(table, trimColumnNames, skipBlankRows);
 

@@ -37,7 +37,7 @@ namespace Palladium.Entities.File
         public string Status { get => _status; set => Set(ref _status, value); }
         private string _salesDocNumber;
         public string SalesDocNumber { get => _salesDocNumber; set => Set(ref _salesDocNumber, value); }
-        private byte _transactionType;
-        public byte TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
+        private int _transactionType;
+        public int TransactionType { get => _transactionType; set => Set(ref _transactionType, value); }
     }
 }

@@ -43,8 +43,8 @@ namespace Palladium.Entities.Inventory
 
     public partial class InvRepackDocEntity : BaseEntity
     {
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int? _dept;
         public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _repackDocIDText;
@@ -101,10 +101,10 @@ namespace Palladium.Entities.Inventory
         public ObservableCollection<RepackingItemsEntity> RepackagedItems { get => _repackagedItems; set => Set(ref _repackagedItems, value); }
         private DateTime _documentDate;
         public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
-        private string _exceptionData;
-        public string ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
-        private string _pL_DepartmentEnabled;
-        public string PL_DepartmentEnabled { get => _pL_DepartmentEnabled; set => Set(ref _pL_DepartmentEnabled, value); }
+        private Exception _exceptionData;
+        public Exception ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
+        private bool _pL_DepartmentEnabled;
+        public bool PL_DepartmentEnabled { get => _pL_DepartmentEnabled; set => Set(ref _pL_DepartmentEnabled, value); }
         private bool _pL_NonIntegratedStock;
         public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
         private string _pL_HomeCurrencyCode;

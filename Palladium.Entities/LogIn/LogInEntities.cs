@@ -29,8 +29,8 @@ namespace Palladium.Entities.LogIn
 {
     public partial class KenyaUserBranchRequestEntity : BaseEntity
     {
-        private int _userId;
-        public int userId { get => _userId; set => Set(ref _userId, value); }
+        private string _userId;
+        public string userId { get => _userId; set => Set(ref _userId, value); }
         private string _userNm;
         public string userNm { get => _userNm; set => Set(ref _userNm, value); }
         private string _pwd;
@@ -87,13 +87,13 @@ namespace Palladium.Entities.LogIn
 
     public partial class StatasticsDisplayEntity : BaseEntity
     {
-        private ObservableCollection<UserStatasticsEntity> _allUserCount;
-        public ObservableCollection<UserStatasticsEntity> AllUserCount { get => _allUserCount; set => Set(ref _allUserCount, value); }
-        private ObservableCollection<UserStatasticsEntity> _userCount;
-        public ObservableCollection<UserStatasticsEntity> UserCount { get => _userCount; set => Set(ref _userCount, value); }
+        private int _allUserCount;
+        public int AllUserCount { get => _allUserCount; set => Set(ref _allUserCount, value); }
+        private int _userCount;
+        public int UserCount { get => _userCount; set => Set(ref _userCount, value); }
         private string _itemText;
         public string ItemText { get => _itemText; set => Set(ref _itemText, value); }
-        private decimal _percent;
-        public decimal Percent { get => _percent; set => Set(ref _percent, value); }
+        private string _percent;
+        public string Percent { get => _percent; set => Set(ref _percent, value); }
     }
 }

@@ -45,8 +45,8 @@ namespace Palladium.Entities.PointOfSale
 
     public partial class CustomShapes : BaseEntity
     {
-        private string _shape;
-        public string Shape { get => _shape; set => Set(ref _shape, value); }
+        private object _shape;
+        public object Shape { get => _shape; set => Set(ref _shape, value); }
         private string _name;
         public string Name { get => _name; set => Set(ref _name, value); }
     }
@@ -185,8 +185,8 @@ namespace Palladium.Entities.PointOfSale
 
     public partial class GetDrawerInfoByDrawerNameEntity : BaseEntity
     {
-        private Guid _centerID;
-        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
+        private Guid? _centerID;
+        public Guid? CenterID { get => _centerID; set => Set(ref _centerID, value); }
     }
 
     public partial class GetPOSDrsLocationsEntity : BaseEntity
@@ -353,8 +353,8 @@ namespace Palladium.Entities.PointOfSale
         public string ReasonNotesText { get => _reasonNotesText; set => Set(ref _reasonNotesText, value); }
         private decimal _openBal;
         public decimal OpenBal { get => _openBal; set => Set(ref _openBal, value); }
-        private string _selectedCashTenderType;
-        public string SelectedCashTenderType { get => _selectedCashTenderType; set => Set(ref _selectedCashTenderType, value); }
+        private POSDrsSplitPmtEntity _selectedCashTenderType;
+        public POSDrsSplitPmtEntity SelectedCashTenderType { get => _selectedCashTenderType; set => Set(ref _selectedCashTenderType, value); }
         private decimal _pettyCash;
         public decimal PettyCash { get => _pettyCash; set => Set(ref _pettyCash, value); }
         private string _closedUser;
@@ -377,8 +377,8 @@ namespace Palladium.Entities.PointOfSale
         public int? OfflineTerminalId { get => _offlineTerminalId; set => Set(ref _offlineTerminalId, value); }
         private string _drawerGroup;
         public string DrawerGroup { get => _drawerGroup; set => Set(ref _drawerGroup, value); }
-        private Guid _centerID;
-        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
+        private Guid? _centerID;
+        public Guid? CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _pEDID;
         public string PEDID { get => _pEDID; set => Set(ref _pEDID, value); }
         private string _custName;
@@ -451,10 +451,10 @@ namespace Palladium.Entities.PointOfSale
         public decimal TotalDrops { get => _totalDrops; set => Set(ref _totalDrops, value); }
         private bool _isDrawerAssigned;
         public bool IsDrawerAssigned { get => _isDrawerAssigned; set => Set(ref _isDrawerAssigned, value); }
-        private int _profileMenuId;
-        public int ProfileMenuId { get => _profileMenuId; set => Set(ref _profileMenuId, value); }
-        private int _shortcutbarId;
-        public int ShortcutbarId { get => _shortcutbarId; set => Set(ref _shortcutbarId, value); }
+        private int? _profileMenuId;
+        public int? ProfileMenuId { get => _profileMenuId; set => Set(ref _profileMenuId, value); }
+        private int? _shortcutbarId;
+        public int? ShortcutbarId { get => _shortcutbarId; set => Set(ref _shortcutbarId, value); }
         private string _cashTender;
         public string CashTender { get => _cashTender; set => Set(ref _cashTender, value); }
         private string _ckBal;
@@ -653,10 +653,10 @@ namespace Palladium.Entities.PointOfSale
         public int ScreenGridRow { get => _screenGridRow; set => Set(ref _screenGridRow, value); }
         private string _screenName;
         public string ScreenName { get => _screenName; set => Set(ref _screenName, value); }
-        private bool _isShortcutsbar;
-        public bool IsShortcutsbar { get => _isShortcutsbar; set => Set(ref _isShortcutsbar, value); }
-        private int _fontSize;
-        public int FontSize { get => _fontSize; set => Set(ref _fontSize, value); }
+        private bool? _isShortcutsbar;
+        public bool? IsShortcutsbar { get => _isShortcutsbar; set => Set(ref _isShortcutsbar, value); }
+        private int? _fontSize;
+        public int? FontSize { get => _fontSize; set => Set(ref _fontSize, value); }
         private string _fontFamily;
         public string FontFamily { get => _fontFamily; set => Set(ref _fontFamily, value); }
         private string _fontColor;

@@ -167,7 +167,7 @@ sealed class SqlGen
                 string l = Member(b.FirstQueryExpression, parent, out cols, forceAliases);
                 string r = Member(b.SecondQueryExpression, parent, out var rc, false);
                 if (cols != null && rc != null)
-                    for (int i = 0; i < Math.Min(cols.Count, rc.Count); i++) cols[i].Type ??= rc[i].Type;
+                    for (int i = 0; i < Math.Min(cols.Count, rc.Count); i++) cols[i].Type = cols[i].Type == null ? rc[i].Type : rc[i].Type == null ? cols[i].Type : Higher(cols[i].Type, rc[i].Type); // the widest branch's type
                 string op = b.BinaryQueryExpressionType switch
                 {
                     BinaryQueryExpressionType.Union => "UNION", BinaryQueryExpressionType.Except => "EXCEPT", _ => "INTERSECT",

@@ -19,6 +19,7 @@ using Palladium.DataAccess.Repository;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
+using ExpressionObjectModel = GrapeCity.ActiveReports.Expressions.ExpressionObjectModel;
 
 namespace Palladium.ViewModels.AccountsReceivable
 {

@@ -1,4 +1,5 @@
 using System;
+using Palladium.Common.Enums;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;

@@ -24,6 +24,7 @@ namespace Palladium.ViewModels.AccountsReceivable
     using Palladium.DataAccess.Repository.AccountsReceivable;
     using Palladium.Entities;
     using Palladium.ViewModels.HelperClasses;
+    using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
     
     public partial class SalesInvoiceViewViewModel : BaseViewModel, IDataErrorInfo
     {

@@ -398,7 +398,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// Runs after a document is recorded. It decides whether profit-center or project
         /// allocation must be edited, then handles printing, SMS, clearing the form and parcels.
         /// </summary>
-        private void AfterProcessInvoice(SalesHelperEntity salesHelper, bool isInvoiceConvert)
+        private void AfterProcessInvoice(SalesHelperEntity salesHelper, bool isInvoiceConvert = false)
         {
             try
             {

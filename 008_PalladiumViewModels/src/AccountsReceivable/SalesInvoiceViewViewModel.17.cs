@@ -30,7 +30,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// Clear form
         /// </summary>
-        public async Task<bool> ClearForm(bool forceClear, bool clearCustNumber = true)
+        public async Task<bool> ClearForm(bool forceClear = false, bool clearCustNumber = true)
         {
             this.IsLoadingOrConverting = false;
             // Posted documents, and a forced clear, skip the discard question. Otherwise the user

@@ -423,7 +423,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     // Only invoices can be picked as the credit note source, and only one sales
                     // type at a time.
-                    SalesDocPickerViewModel salesDocPickerViewModel = new SalesDocPickerViewModel(SalesDocPickerTypeToFind.Invoice, PickerStartDate, PickerEndDate, isMultipleSalesTypes: false, filtered: false);
+                    SalesDocPickerViewModel salesDocPickerViewModel = new SalesDocPickerViewModel(SalesDocPickerTypeToFind.Invoice, PickerStartDate, PickerEndDate, false, false);
 
                     if (EventOpenSalesDocPickerForm(salesDocPickerViewModel))
                     {

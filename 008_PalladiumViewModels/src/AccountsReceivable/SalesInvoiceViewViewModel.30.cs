@@ -16,6 +16,7 @@ using Palladium.Entities.AccountsReceivable;
 using Palladium.Model;
 using Palladium.ViewModels.HelperClasses;
 using System;
+using Palladium.Common.Enums;
 using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;

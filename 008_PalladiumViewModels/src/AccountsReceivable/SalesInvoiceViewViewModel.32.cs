@@ -727,7 +727,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             {
                                 for (var i = 0; i < taxLine.Count; i++)
                                 {
-                                    taxLine[i].EnterTaxAmount =
+                                    taxLine.get_DetailLine(i).EnterTaxAmount =
                                         SalesEntities.ElementAt(row).Tax;
                                 }
 

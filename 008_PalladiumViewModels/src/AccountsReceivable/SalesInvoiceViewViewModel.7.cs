@@ -26,7 +26,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         public async void OpenSales()
         {
             _isFixDocNumber = false;
-            if (!await ClearForm(blnMsg: false, isKeyPress: true))
+            if (!await ClearForm(false, true))
             {
                 return;
             }
@@ -102,7 +102,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         // The customer is set before any lines are added, so the copied lines are
                         // priced and taxed for that customer.
-                        await SetCustomer(isGetcost: false, isKeyPress: false);
+                        await SetCustomer(false, false);
                         GetCustomerDescription();
 
                         try

@@ -36,7 +36,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 if (!IsLaunchConvertDeliveryAdvice)
                 {
                     //-->Make sure a undeleted [Blank] recordis loaded here before launching open form
-                    if (!await ClearForm(ignorePrompt: false))
+                    if (!await ClearForm(false))
                     {
                         return;
                     }
@@ -63,7 +63,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     //-->Make sure a undeleted [Blank] record is loaded here before launching open form
                     if (IsLaunchConvertDeliveryAdvice)
                     {                        
-                        if (!await ClearForm(ignorePrompt: false))
+                        if (!await ClearForm(false))
                         {
                             return;
                         }
@@ -159,13 +159,12 @@ namespace Palladium.ViewModels.AccountsReceivable
         // method accessible thru binding
         async public void PickInventoryItem(int row, string fieldName, string searchText = "")
         {
-            //-->Hook up to Inventory Picker module; Populate values to Grid rows
+            //-->Hook up to Inventory Picker module; the view opens the picker and populates the row
+            //   through PopulateResultsToGrid, as on the sales screen
             if (this.EventOpenInventoryPickerForm != null)
             {
-                var entity = new InventoryPickerViewModel(_documentDate, (int)InvSearchType.Inventory, _searchChoice, true, false, false, true, false, searchText, _miscTradeDiscount, Settings.mTradeDiscount.lngMThruster, false, false, false, false, false, false, _customerNumber);
-                this.EventOpenInventoryPickerForm(entity);
-
-                this.PopulateResultsToGrid(row, fieldName, entity);
+                AutoSearch = searchText;
+                this.EventOpenInventoryPickerForm(row, fieldName);
             }
         }
         

@@ -382,7 +382,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// async void: exceptions cannot reach the caller and are shown through ErrorDialog
         /// instead. _isUpsellItemLoad blocks reentry while it is set.
         /// </summary>
-        public async void FetchUpsellItems(string partNumber, bool isCheckUpsellExistOnly)
+        public async void FetchUpsellItems(string partNumber = "", bool isCheckUpsellExistOnly = false)
         {
             if (this._isUpsellItemLoad)
                 return;

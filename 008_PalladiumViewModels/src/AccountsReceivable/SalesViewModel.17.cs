@@ -81,7 +81,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// then either starts a new document or reloads this one, and finally records courier
         /// parcels.
         /// </summary>
-        private void AfterProcessInvoice(SalesHelperEntity salesHelper, Boolean isInvoiceConvert)
+        private void AfterProcessInvoice(SalesHelperEntity salesHelper, Boolean isInvoiceConvert = false)
         {
             try
             {
@@ -574,7 +574,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// cash sales, credit requests, orders and laybys. A refusal shows the error and clears the
         /// form.
         /// </summary>
-        public async Task SetCustomer(bool loadCombosButDontSet, Boolean ignoreHold = false, Boolean isFromInterestBilling = false)
+        public async Task SetCustomer(bool loadCombosButDontSet = false, Boolean ignoreHold = false, Boolean isFromInterestBilling = false)
         {
             await RetrieveCustomerSettings(loadCombosButDontSet, isFromInterestBilling);
             // ignoreHold applies after the settings have been loaded, because loading them sets

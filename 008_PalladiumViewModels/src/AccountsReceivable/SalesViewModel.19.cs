@@ -307,7 +307,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
                 PrepareBinForDAConversion();
-                await RetrieveCustomerSettings(loadLocations: true, loadSalesperson: false);
+                await RetrieveCustomerSettings(true, false);
                 SetVATNumber(false);
                 // Terms are matched by substring, so the first terms entry containing the DA's
                 // term text is selected, or null if none does.
@@ -592,7 +592,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 PrepareBinForDAConversion();
                 GetImageCount();
-                await RetrieveCustomerSettings(loadLocations: true, loadSalesperson: false);
+                await RetrieveCustomerSettings(true, false);
                 SelectedTerms = TermsList.Where(x => x.Contains(_termLoadDA)).FirstOrDefault();
                 if (_isForeignLoadDA)
                 {

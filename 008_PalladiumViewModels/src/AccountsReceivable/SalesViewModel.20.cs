@@ -42,7 +42,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <returns>
         /// The <see cref="Task"/>.
         /// </returns>
-        public async Task<bool> ClearForm(bool forceClear, bool clearCustNumber = true)
+        public async Task<bool> ClearForm(bool forceClear = false, bool clearCustNumber = true)
         {
             try
             {

@@ -635,11 +635,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                             // the MA value unless it is zero, and anything else takes
                             // AutoBuildLRC. For example, with option 2, LRC 10 and MA 12 give 12;
                             // LRC 12 and MA 0 give 12; LRC 0 and MA 0 give 0.
-                            if (salesObj.Type == (int)Palladium.Common.Shared.ItemType.AutoKit)
+                            if (salesObj.Type == (int)Palladium.Common.Enums.ItemType.AutoKit)
                             {
                                 salesObj.Cost = item.Cost;
                             }
-                            else if (salesObj.Type == (int)Palladium.Common.Shared.ItemType.ManualKit)
+                            else if (salesObj.Type == (int)Palladium.Common.Enums.ItemType.ManualKit)
                             {
                                 salesObj.Cost = item.StandardCost;
                             }
@@ -651,7 +651,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 {
                                     GPCalc = item.GPCalc;
                                 }
-                                else if (salesObj.Type == (int)Palladium.Common.Shared.ItemType.NonStock)
+                                else if (salesObj.Type == (int)Palladium.Common.Enums.ItemType.NonStock)
                                 {
                                     GPCalc = item.AutoBuildSC;
                                 }
@@ -982,7 +982,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // Cost, and ManualKit has no branch of its own, so it goes through
                                 // the GPCalc rules below. Keep this in mind when aligning the two
                                 // paths.
-                                if (salesObj.Type == (int)Palladium.Common.Shared.ItemType.AutoKit)
+                                if (salesObj.Type == (int)Palladium.Common.Enums.ItemType.AutoKit)
                                 {
                                     salesObj.Cost = item.StandardCost;
                                 }
@@ -994,7 +994,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     {
                                         GPCalc = item.GPCalc;
                                     }
-                                    else if (salesObj.Type == (int)Palladium.Common.Shared.ItemType.NonStock)
+                                    else if (salesObj.Type == (int)Palladium.Common.Enums.ItemType.NonStock)
                                     {
                                         GPCalc = item.AutoBuildSC;
                                     }
@@ -1155,7 +1155,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // lookups below read it.
                     GetAllBinItems(item.Number, item.Location, SalesEntities.IndexOf(item) + 1, string.Empty);
 
-                    if (item.Type != (int)Palladium.Common.Shared.ItemType.TimeCharge)
+                    if (item.Type != (int)Palladium.Common.Enums.ItemType.TimeCharge)
                     {
                         app = _listInvBinExt.FindIndex(x => x.LocName == item.Location && x.PartNumber == item.Number && x.StockingBin == true);
                         if (app < 0)
@@ -1372,7 +1372,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 var retValue = new Dictionary<string, string>();
                 // LPO comes from the EFD document lookup; "0000000000" counts as no LPO and keeps
                 // the field hidden.
-                retValue = ZambiaTaxHelper.GetOrigionalEFDDocumentNumbers(string.Empty, DocNumber);
+                retValue = HelperClasses.ZambiaTaxHelper.GetOrigionalEFDDocumentNumbers(string.Empty, DocNumber);
                 if (retValue != null)
                 {
                     string OriginalLPO = retValue.ContainsKey("OriginalLPO") ? retValue["OriginalLPO"] : string.Empty;

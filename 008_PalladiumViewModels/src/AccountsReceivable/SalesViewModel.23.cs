@@ -1,5 +1,6 @@
 using DevExpress.Mvvm;
 using DevExpress.Xpf.Core;
+using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.Inventory;
@@ -522,7 +523,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // then returns before the sign flip, so no lines that are only half converted
                 // remain.
                 ErrorDialog.ShowDialog(se);
-                ClearForm(isHardReset: true, clearReferenceSetup: true);
+                ClearForm(true, true);
                 GetRevisionDetails();
                 return;
             }

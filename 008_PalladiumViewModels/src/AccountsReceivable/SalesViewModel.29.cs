@@ -14,6 +14,8 @@
   using Palladium.Common;
   using NorreLio.Palladium.Common.Settings;
   using static NorreLio.Palladium.Common.Tax.modTxFunctions;
+  using NorreLio.Palladium.Common.Tax;
+  using static NorreLio.Palladium.Common.Settings.mEntEnums;
   using static Palladium.Common.Enums.SerialLotStatus;
   using GalaSoft.MvvmLight.Threading;
   #endregion

@@ -240,7 +240,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         _salesDimensionsPickerVM.DimProCode = SalesEntities.ElementAt(row).DimensionProfile;
                         _salesDimensionsPickerVM.Price = SalesEntities.ElementAt(row).Price;
-                        string dimensionGuid = SalesEntities.ElementAt(row).DimensionGUID;
+                        string dimensionGuid = SalesEntities.ElementAt(row).DimensionGUID.ToString();
 
                         // Find LineDimensionProfileEntity object matching the Dimensional Guid to be entered into grid line.
                         // This object holds all the header information for that object.  

@@ -190,7 +190,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
                         else if (SalesEntities.ElementAt(row).IsInventorySerial && BinCode != lbincode)
                         {
-                            GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.BinLocation, true), row, IsCredit: false);
+                            GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.BinLocation, true), row);
                         }
                     }
                     else

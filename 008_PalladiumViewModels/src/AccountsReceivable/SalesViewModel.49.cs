@@ -618,7 +618,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             // With one tax detail and a stored nonzero tax, that amount is entered
                             // on the detail, so a manually entered tax survives the reload.
                             // Otherwise the tax is recalculated from the code and amount.
-                            if (((System.Collections.CollectionBase)taxLine).Count == 1 && SalesEntities[lineIndex].Tax != decimal.Zero)
+                            if (taxLine.Count == 1 && SalesEntities[lineIndex].Tax != decimal.Zero)
                             {
                                 taxLine.get_DetailLine(0).EnterTaxAmount = SalesEntities[lineIndex].Tax;
                                 SalesEntities[lineIndex].Tax = taxLine.ReturnTotalTax();
@@ -655,7 +655,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             taxLine2.InputTaxCode = _salesEntities[lineIndex].TaxCode;
                             taxLine2.InputLineAmount = _salesEntities[lineIndex].Amount;
                             SalesEntities[lineIndex].TaxObject = taxLine2;
-                            if (((System.Collections.CollectionBase)taxLine2).Count == 1 && SalesEntities[lineIndex].Tax != decimal.Zero)
+                            if (taxLine2.Count == 1 && SalesEntities[lineIndex].Tax != decimal.Zero)
                             {
                                 taxLine2.get_DetailLine(0).EnterTaxAmount = SalesEntities[lineIndex].Tax;
                                 SalesEntities[lineIndex].Tax = taxLine2.ReturnTotalTax();

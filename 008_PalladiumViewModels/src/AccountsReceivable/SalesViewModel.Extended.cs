@@ -39,7 +39,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 int daysExpire = 0;
 
                 // GET INVENTORY DETAILS and  SERIAL/LOT TYPE
-                _serialTypeData = await _salesDB.GetInvSerialTypeData(partNumber, quantity, isDimension) as InventoryData;
+                _serialTypeData = await _salesDB.GetInvSerialTypeData(partNumber, quantity, isDimension);
 
                 daysExpire = _serialTypeData.DaysExpire;
 

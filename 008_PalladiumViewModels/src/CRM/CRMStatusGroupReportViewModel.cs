@@ -1388,7 +1388,7 @@ namespace Palladium.ViewModels.CRM
                 // holds.
                 report.PageReport.Report.DataSources[0].ConnectionProperties.ConnectString = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString;
 
-                CompanyDataEntity lCmpVariables = await _contractBillingDB.GetCompanyData();
+                CompanyEntity lCmpVariables = await _contractBillingDB.GetCompanyData();
                 if (lCmpVariables == null)
                 {
                     throw new NoDataFoundException(message: ExceptionMessage.CompanyInfoMissing);

@@ -24,7 +24,7 @@ namespace Palladium.ViewModels.ControlPanel
     {
         #region Members
 
-        private DataAccess.BudgetsTargetsDB _budgetsTargetsdb;
+        private DataAccess.Repository.ControlPanel.BudgetsTargetsDB _budgetsTargetsdb;
 
         #endregion
 
@@ -449,7 +449,7 @@ namespace Palladium.ViewModels.ControlPanel
         public BudgetsTargetsViewModel()
         {
             // Initialize the data access object.
-            _budgetsTargetsdb = new DataAccess.BudgetsTargetsDB();
+            _budgetsTargetsdb = new DataAccess.Repository.ControlPanel.BudgetsTargetsDB();
 
             // Initialize collections.
             AcctBudgetEntities = new ObservableCollection<AcctBudgetEntity>();

@@ -2258,7 +2258,7 @@ namespace Palladium.ViewModels.ControlPanel
                 VendorDesc = string.Empty;
 
                 if (!string.IsNullOrWhiteSpace(this.VendorName))
-                    VendorDesc = await _userdb.GetVendorDescription(entityCode: this.VendorName);
+                    VendorDesc = await _userdb.GetVendorDescription(VendorName: this.VendorName);
             }
             catch (Exception error)
             {

@@ -22,6 +22,7 @@ namespace Palladium.ViewModels.HelperClasses
             { "POSDE", "strPOSDE" }, { "POSMR", "strPOSMR" }, { "POSCD", "strPOSCD" }, { "POSVP", "strPOSVP" },
             { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
             { "ReceivablesEmailCN", "col44" }, { "ReceivablesEmailRC", "col46" }, { "ReceivablesEmailST", "col49" },
+            { "DA", "strDA" }, { "ReceivablesEmailDA", "col67" },
             { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" },
             { "WarehouseEmailPS", "col57" }, { "WarehouseEmailMF", "col58" }, { "SP", "strSP" }, { "WarehouseEmailSP", "col56" },
             { "CRMOverDueTaskListing", "strCRMOverDueTaskListing" }, { "CRMProductivityReport", "strCRMProductivityReport" }, { "CRMStatusGroupReport", "strCRMStatusGroupReport" }
@@ -33,7 +34,8 @@ namespace Palladium.ViewModels.HelperClasses
             { "POS", "col14" }, { "POSSO", "strPOSSO" }, { "POSSQ", "strPOSSQ" }, { "POSLB", "strPOSLB" },
             { "POSDE", "strPOSDE" }, { "POSMR", "strPOSMR" }, { "POSCD", "strPOSCD" }, { "POSVP", "strPOSVP" },
             { "POSRC", "strPOSRC" }, { "POSRCCopy", "strPOSRCCopy" },
-            { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" }
+            { "TK", "strTK" }, { "SH", "strSH" }, { "MS", "strMS" }, { "SHLBL", "strSHLBL" }, { "MSLBL", "strMSLBL" },
+            { "DA", "strDA" }
         };
 
         // The warehouse documents (pick ticket, packing slip, manifest and their labels) and their built-in layouts.
@@ -99,6 +101,22 @@ namespace Palladium.ViewModels.HelperClasses
         public string CRMProductivityReport { get { Fetch(new[] { "CRMProductivityReport" }); return Form("CRMProductivityReport"); } }
         public string CRMStatusGroupReport { get { Fetch(new[] { "CRMStatusGroupReport" }); return Form("CRMStatusGroupReport"); } }
         public string WarehouseEmailMF { get { return Form("WarehouseEmailMF"); } }
+        // The sales documents' built-in layouts, used when no form is set for the document.
+        public string INDefault { get { return SalesDefaultForm("Ent_Invoice"); } }
+        public string INCopyDefault { get { return SalesDefaultForm("Ent_InvoiceCopy"); } }
+        public string INDefaultWSIN { get { return SalesDefaultForm("Ent_WSInvoice"); } }
+        public string SODefault { get { return SalesDefaultForm("Ent_SalesOrder"); } }
+        public string QUDefault { get { return SalesDefaultForm("Ent_Quote"); } }
+        public string CRDefault { get { return SalesDefaultForm("Ent_CreditRequest"); } }
+        public string PrinterDN { get { return Printer("DN"); } }
+        public string DADefault { get { return SalesDefaultForm("Ent_DeliveryAdvice"); } }
+        public string PrinterDA { get { Fetch(new[] { "DA" }); return Printer("DA"); } }
+        public string ReceivablesEmailDA { get { Fetch(new[] { "ReceivablesEmailDA" }); return Form("ReceivablesEmailDA"); } }
+
+        private static string SalesDefaultForm(string pLayout)
+        {
+            return System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Forms", pLayout + ".rdlx");
+        }
 
         public string PrinterTK { get { return Printer("TK"); } }
         public string PrinterSH { get { return Printer("SH"); } }

@@ -440,7 +440,7 @@ namespace Palladium.ViewModels.Inventory
         {
             try
             {
-                if (string.Compare(fieldName, GetDescriptionAttribute(OIEnum.OIPartNumber)) == 0)
+                if (string.Compare(fieldName, EnumHelper.GetDescriptionAttribute(OIEnum.OIPartNumber)) == 0)
                 {
                     if (EventOpenInventoryPickerForm != null)
                     {
@@ -460,7 +460,7 @@ namespace Palladium.ViewModels.Inventory
                         return;
                     }
                 }
-                else if (string.Compare(fieldName, GetDescriptionAttribute(OIEnum.OIWarehouseLocation)) == 0)
+                else if (string.Compare(fieldName, EnumHelper.GetDescriptionAttribute(OIEnum.OIWarehouseLocation)) == 0)
                 {
                     // A serial-type row's location may not change once any of its serials carries
                     // a LastDoc.
@@ -595,7 +595,7 @@ namespace Palladium.ViewModels.Inventory
                     }
                 }
                 // Serial & Lot Number
-                else if (string.Compare(fieldName, GetDescriptionAttribute(OIEnum.OISerialLot)) == 0)
+                else if (string.Compare(fieldName, EnumHelper.GetDescriptionAttribute(OIEnum.OISerialLot)) == 0)
                 {
                     // Do not allow to proceed if no part number.
                     if (string.IsNullOrEmpty(OriginalItems.ElementAt(row).Number))
@@ -652,7 +652,7 @@ namespace Palladium.ViewModels.Inventory
                     // Quantity
                     OriginalItems.ElementAt(row + intRow).Quantity = decQty;
 
-                    AfterEditOriginalItems(GetDescriptionAttribute(OIEnum.OIQuantity),
+                    AfterEditOriginalItems(EnumHelper.GetDescriptionAttribute(OIEnum.OIQuantity),
                         row + intRow, blnSkipToDimensionColumn, false);
                 }
 

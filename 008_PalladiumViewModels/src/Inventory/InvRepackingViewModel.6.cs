@@ -116,7 +116,7 @@ namespace Palladium.ViewModels.Inventory
                         NumPickTotalQnty = RepackagedItems.ElementAt(row).Quantity;
                     }
 
-                    var ser = new SerialNumbersPickersViewModel(false, DocNumber, row, RepackagedItems.ElementAt(row).Number, RepackagedItems.ElementAt(row).Location, NumPickTotalQnty, Min, Max, Format, isMethod, Type, IsExpiryDate, ExpiryDateAuth, TranTypeSerialNumbers.RepackItems, "", "", DimProCode, IsDimensions, IsDimensionExcel: true);
+                    var ser = new SerialNumbersPickersViewModel(false, DocNumber, row, RepackagedItems.ElementAt(row).Number, RepackagedItems.ElementAt(row).Location, NumPickTotalQnty, Min, Max, Format, isMethod, Type, IsExpiryDate, ExpiryDateAuth, TranTypeSerialNumbers.RepackItems, "", "", DimProCode, IsDimensions);
                     ser.serialNumberList = serialnumberList;
 
                     SerialNumberEntity item = new SerialNumberEntity();

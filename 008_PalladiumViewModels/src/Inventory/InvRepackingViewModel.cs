@@ -8,7 +8,6 @@ using DevExpress.Mvvm.UI;
 using DevExpress.Spreadsheet;
 using GalaSoft.MvvmLight.Command;
 using Palladium.Common.Enums;
-using NorreLio.Palladium.Common.Settings.JobsPosting.Payrolls;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.DataAccess.Repository;
@@ -620,18 +619,18 @@ namespace Palladium.ViewModels.Inventory
 
         public event DlgtOpenFileBrowserForm EventOpenFileBrowserForm;
 
-        public delegate bool DlgtOpenProjectAllocationForm(ProjectAllocationViewModel projectAllocationViewModel);
+        public delegate void DlgtOpenProjectAllocationForm(ProjectAllocationType allocationtype);
 
         public event DlgtOpenProjectAllocationForm EventOpenProjectAllocationForm;
 
-        public delegate bool DlgtOpenUserEnteredForm(UserEnteredViewModel userEnteredViewModel);
+        public delegate void DlgtOpenUserEnteredForm(string user, DateTime entryDate);
 
         public event DlgtOpenUserEnteredForm EventOpenUserEnteredForm;
 
 
         public event DlgtSetCursor EventSetCursor;
 
-        public delegate void DlgtCloseForm(BaseViewModel viewModel);
+        public delegate void DlgtCloseForm();
 
         public event DlgtCloseForm EventCloseForm;
 

@@ -72,7 +72,7 @@ namespace Palladium.ViewModels.PointOfSale
 
                 if (authorizingUser)
                 {
-                    _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.Discount, isNotForVoid: true);
+                    _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.Discount, true);
                     _authorizationViewModel.WindowTitle = "Line Discount " + _authorizationViewModel.WindowTitle;
                     // Only admins or users with drawer rights are offered as approvers.
                     _authorizationViewModel.UserList = new ObservableCollection<UserEntity>(new List<UserEntity>(await _commonAccessDB.GetARUsers())
@@ -110,7 +110,7 @@ namespace Palladium.ViewModels.PointOfSale
                     t1.IsAdjust = false;
                     t1.AuthUserName = _authorizationViewModel.SelectedUser.UserName;
                     t1.UserName = CommonProperties.PL_oCurrentUser.UserName;
-                    t1.ChangeType = NorreLio.Palladium.Common.Enums.ChangeType.LineDisc;
+                    t1.ChangeType = (int)Palladium.Common.Enums.ChangeType.LineDisc;
                     if (!string.IsNullOrEmpty(_authorizationViewModel.SelectedAuthorizationReason))
                     {
                         t1.ReasonCode = _authorizationViewModel.SelectedAuthorizationReason;
@@ -140,7 +140,7 @@ namespace Palladium.ViewModels.PointOfSale
                         {
                             // A missing or broken tax code setup counts as tax-exclusive, so the
                             // discount falls back to the subtotal.
-                            TaxInclusive = this.oTaxCodes.TaxNotSetup ? false : oTaxCodes.Code(_taxCode).Definition(0).Included;
+                            TaxInclusive = this.oTaxCodes.TaxNotSetup ? false : oTaxCodes.get_Code(_taxCode).get_Definition(0).Included;
                         }
                         catch
                         {
@@ -167,7 +167,7 @@ namespace Palladium.ViewModels.PointOfSale
                     bool TaxInclusive;
                     try
                     {
-                        TaxInclusive = this.oTaxCodes.TaxNotSetup ? false : oTaxCodes.Code(_taxCode).Definition(0).Included;
+                        TaxInclusive = this.oTaxCodes.TaxNotSetup ? false : oTaxCodes.get_Code(_taxCode).get_Definition(0).Included;
                     }
                     catch
                     {

@@ -199,7 +199,7 @@ namespace Palladium.ViewModels.PointOfSale
                 // SaveBOMs fills _listBOM and the bin row ids, so it must run before they are
                 // copied.
                 SaveBOMs();
-                salesHelper.ListBOM = _listBOM;
+                salesHelper.ListBOM = new ObservableCollection<InvBOMEntity>(_listBOM);
                 salesHelper.ListInvBinExtRowid = _listInvBinExtRowIdBOM;
                 salesHelper.CustomerDefaultTenderType = _customerDefaultTenderType;
                 salesHelper.SavingOnCashOnTender = SavingOnCashOnTender;

@@ -513,7 +513,7 @@ namespace Palladium.ViewModels.PointOfSale
                     }
                     catch (Exception)
                     {
-                        throw new InvalidPrinterException(new PrinterSettings { PrinterName = formPrinter });
+                        throw new System.Drawing.Printing.InvalidPrinterException(new PrinterSettings { PrinterName = formPrinter });
                     }
                 }
 

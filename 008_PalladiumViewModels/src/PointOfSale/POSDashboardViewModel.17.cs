@@ -30,6 +30,9 @@ namespace Palladium.ViewModels.PointOfSale
 {
     public partial class POSDashboardViewModel : BaseViewModel
     {
+        // Set while an authorisation password was refused, so the authorisation dialog opens again.
+        private bool _password;
+
         /// <summary>
         /// Handles a finished cell edit in the sales grid, dispatching on the column index: 1 part
         /// number, 3 description, 4 quantity, 5 unit, 6 price, 7 discount %, 8 margin check, 9 tax,
@@ -805,7 +808,7 @@ namespace Palladium.ViewModels.PointOfSale
                     }
                     if (SalesEntities.ElementAt(row).Qty < decimal.Zero && SalesEntities.ElementAt(row).AllowEditing && _isAuthNeed)
                     {
-                        _authorizationViewModel = new AuthorizationViewModel();
+                        _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.Default, true);
                         _authorizationViewModel.WindowTitle = "Refund " + _authorizationViewModel.WindowTitle;
                         // Only users who may authorise refunds or are admins and are not locked
                         // out can approve.
@@ -1036,7 +1039,7 @@ namespace Palladium.ViewModels.PointOfSale
 
                         if (_isAuthNeed && isAuthorizationRequired)
                         {
-                            _authorizationViewModel = new AuthorizationViewModel();
+                            _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.Default, true);
                             _authorizationViewModel.WindowTitle = "Price " + _authorizationViewModel.WindowTitle;
                             // Approvers are admins, plus drawer-rights users under the drawer
                             // option.
@@ -1120,7 +1123,7 @@ namespace Palladium.ViewModels.PointOfSale
                     {
                         if (!CommonProperties.PL_oCurrentUser.IsAdmin && !CommonProperties.PL_oCurrentUser.ARPriceChangeAllowed && isAuthorizationRequired && !isLineDiscOveride)
                         {
-                            _authorizationViewModel = new AuthorizationViewModel();
+                            _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.Default, true);
                             _authorizationViewModel.WindowTitle = "Price " + _authorizationViewModel.WindowTitle;
                             _authorizationViewModel.UserList = new ObservableCollection<UserEntity>(new List<UserEntity>(await _commonAccessDB.GetARUsers()).Where(a => a.IsAdmin || a.ARPriceChangeAllowed));
 

@@ -669,7 +669,7 @@ namespace Palladium.ViewModels.PointOfSale
             {
                 // A failed total calculation clears the whole sale.
                 ErrorDialog.ShowDialog(ex);
-                ClearForm();
+                ClearForm(true);
             }
         }
 
@@ -723,7 +723,7 @@ namespace Palladium.ViewModels.PointOfSale
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
-                ClearForm();
+                ClearForm(true);
             }
 
             // Reached only after an exception, after the form has been cleared; returns whatever

@@ -113,11 +113,11 @@ namespace Palladium.ViewModels.PointOfSale
                 // passed on as the new location.
                 if (string.IsNullOrEmpty(changedLocation))
                 {
-                    GridAfterEdit(type: 1, row: row);
+                    GridAfterEdit(col: 1, row: row);
                 }
                 else
                 {
-                    GridAfterEdit(type: 1, row: row, newLocation: changedLocation);
+                    GridAfterEdit(col: 1, row: row, changedLocation: changedLocation);
                 }
                 RefreshApplyDiscount();
                 // The search text is cleared only after the item is added and priced, so the next
@@ -138,7 +138,7 @@ namespace Palladium.ViewModels.PointOfSale
                 SalesEntities.Add(salesEntity);
                 int row = _SalesEntities.Count - 1;
                 SelectedSalesItem = SalesEntities.ElementAt(row);
-                GridAfterEdit(type: 1, row: row);
+                GridAfterEdit(col: 1, row: row);
                 RefreshApplyDiscount();
                 AutoSearch = string.Empty;
             }

@@ -597,7 +597,7 @@ namespace Palladium.ViewModels.PointOfSale
         {
             var bCheckTerminalID = true;
             // In terminal offline mode, failing to read the XML settings blocks loading the form.
-            if (Common.Shared.SystemVariables.PL_POS_OFFLINE == NorreLio.Palladium.Common.Settings.mEntEnums.PL_POSOfflineOpts.Terminal && !ReadXmlSettings())
+            if (Common.Shared.SystemVariables.PL_POS_OFFLINE == (int)NorreLio.Palladium.Common.Settings.mEntEnums.PL_POSOfflineOpts.Terminal && !ReadXmlSettings())
             {
                 bCheckTerminalID = false;
             }

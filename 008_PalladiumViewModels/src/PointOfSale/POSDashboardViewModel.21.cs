@@ -168,7 +168,7 @@ namespace Palladium.ViewModels.PointOfSale
                             totalBOMs = 0.00m;
                             foreach (var invbom in listBomEntities)
                             {
-                                _cost = invbom.GLCalc.Value;
+                                _cost = invbom.GLCalc;
                                 _qty = Convert.ToDecimal(invbom.Qty);
 
                                 totalBOMs += _cost * _qty;
@@ -243,7 +243,7 @@ namespace Palladium.ViewModels.PointOfSale
                     }
                     if (tempPrice.HasValue)
                     {
-                        invbom.Selling = tempPrice;
+                        invbom.Selling = tempPrice.Value;
                     }
                     invbom.Amount = invbom.Qty * invbom.Selling;
 
@@ -576,7 +576,7 @@ namespace Palladium.ViewModels.PointOfSale
                         for (int i = 0; i < SalesEntities.Where(s => !s.IsDiscountTAX).Count(); i++)
                         {
                             var tmpSale = SalesEntities.ElementAt(i);
-                            GridAfterEdit(1, i, tmpSale.Qty, 0.00m, false, true, location: tmpSale.Location);
+                            GridAfterEdit(1, i, tmpSale.Qty, 0.00m, false, true, changedLocation: tmpSale.Location);
                             if (!string.IsNullOrEmpty(tmpSale.Number))
                             {
                                 CalcContractPricing(false);

@@ -165,7 +165,7 @@ namespace Palladium.ViewModels.PointOfSale
             // _listBOM.
             SaveBOMs();
 
-            obj.ListBOM = _listBOM;
+            obj.ListBOM = new System.Collections.ObjectModel.ObservableCollection<InvBOMEntity>(_listBOM);
             obj.ListInvBinExtRowid = _listInvBinExtRowIdBOM;
             obj.RevisionNumber = RevisionNumber;
             obj.AutoCompleteEntity = GetOptionalFieldsValue();
@@ -230,13 +230,13 @@ namespace Palladium.ViewModels.PointOfSale
                 // apart.
                 if (IsTerminal() && !IsAdjusting)
                 {
-                    entity = await dbo.RecordOrder(obj);
+                    entity = await dbo.RecordOrder(obj, false);
                     string s = sales.JSONSerilaize<SalesHelperEntity>();
                     await dbo.SaveOfflineDocumentData(s, 1);
                 }
                 else
                 {
-                    entity = await dbo.RecordOrder(obj);
+                    entity = await dbo.RecordOrder(obj, false);
                 }
                 // The local counter advances only after the record call returns, so a failed save
                 // does not use up a number.
@@ -246,13 +246,13 @@ namespace Palladium.ViewModels.PointOfSale
             {
                 if (IsTerminal() && !IsAdjusting)
                 {
-                    entity = await dbo.RecordQuote(obj);
+                    entity = await dbo.RecordQuote(obj, false);
                     string s = sales.JSONSerilaize<SalesHelperEntity>();
                     await dbo.SaveOfflineDocumentData(s, 2);
                 }
                 else
                 {
-                    entity = await dbo.RecordQuote(obj);
+                    entity = await dbo.RecordQuote(obj, false);
                 }
 
                 _nextQuoteNumber++;
@@ -261,7 +261,7 @@ namespace Palladium.ViewModels.PointOfSale
             {
                 if (IsTerminal() && !IsAdjusting)
                 {
-                    entity = await dbo.RecordLayby(obj);
+                    entity = await dbo.RecordLayby(obj, false);
                     // Copies the receipts produced while recording the layby into the offline
                     // copy.
                     sales.ReceiptsHelpers = obj.ReceiptsHelpers;
@@ -270,7 +270,7 @@ namespace Palladium.ViewModels.PointOfSale
                 }
                 else
                 {
-                    entity = await dbo.RecordLayby(obj);
+                    entity = await dbo.RecordLayby(obj, false);
                 }
 
                 _nextLBNumber++;

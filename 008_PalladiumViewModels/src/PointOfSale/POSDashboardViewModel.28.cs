@@ -18,6 +18,7 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.POS;
 using Palladium.DataAccess.Repository.POS;
 using Palladium.Common.Shared;
+using Palladium.Common.Enums;
 using Palladium.Common.Helpers;
 using static NorreLio.Palladium.Common.Settings.mEntEnums;
 using static NorreLio.Palladium.Common.Settings.mEnums;
@@ -216,7 +217,7 @@ namespace Palladium.ViewModels.PointOfSale
                     PL_POSAllowReturns = mOption.IsAllowReturns;
                     PL_POSAllowVoids = mOption.IsAllowVoids;
                     PL_POSAllowPayouts = mOption.IsAllowPayouts;
-                    PL_POSPriceOptions = (PL_POSPriceOpts)mOption.POSPrcOpts;
+                    PL_POSPriceOptions = (PL_POSPriceOpts)Convert.ToInt32(mOption.POSPrcOpts);
                     PL_POSCashMode = mOption.IsCashMode;
                     PL_POSCashCustomer = mOption.CustName;
                     PL_POSDropWarning = mOption.IsDropWarn;
@@ -236,7 +237,7 @@ namespace Palladium.ViewModels.PointOfSale
                     _embeddedBarEnd = mOption.EmbBarEnd; ;
                     // Any embedding type other than the two modes or Unset falls back to Mode1, so
                     // a bad stored value still gives a usable type.
-                    switch ((PL_POSEmbeddingType)mOption.EmbType)
+                    switch ((PL_POSEmbeddingType)Convert.ToInt32(mOption.EmbType))
                     {
                         case PL_POSEmbeddingType._1_Mode1:
                             PL_EmbeddedType = PL_POSEmbeddingType._1_Mode1;
@@ -284,7 +285,7 @@ namespace Palladium.ViewModels.PointOfSale
                     mCust = await _posDashboardDB.GetCustomerCount(PL_POSCashCustomer, PL_HomeCurrencyCode);
                     // The configured cash customer must exist in the home currency before any cash
                     // sale is taken. mCust is read without a null check.
-                    if (mCust.CustomerCount == 0)
+                    if (Convert.ToInt32(mCust.CustomerCount) == 0)
                     {
                         throw (new InvalidUserOperationException(
                             "POS mode is set to cash Customer, however, cash Customer assigned could not be found or is a foreign currency type Customer. Please check your POS option settings and try again."));

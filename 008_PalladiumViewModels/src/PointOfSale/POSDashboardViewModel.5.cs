@@ -400,7 +400,7 @@ namespace Palladium.ViewModels.PointOfSale
 
                     if (authRequired)
                     {
-                        _authorizationViewModel = new AuthorizationViewModel.AuthorizationViewModel(AuthorizationType.AdministratorUserAuthorization, true);
+                        _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.AdministratorUserAuthorization, true);
 
                         _authorizationViewModel.WindowTitle = "Offline Period Limit " + _authorizationViewModel.WindowTitle;
 
@@ -683,7 +683,7 @@ namespace Palladium.ViewModels.PointOfSale
 
             if (authRequired)
             {
-                _authorizationViewModel = new AuthorizationViewModel.AuthorizationViewModel(AuthorizationType.AdministratorUserAuthorization, true);
+                _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.AdministratorUserAuthorization, true);
                 _authorizationViewModel.WindowTitle = "Void " + _authorizationViewModel.WindowTitle;
                 // This awaits inside an async void command, so the UI stays responsive. Exceptions
                 // from GetARUsers are not caught here.

@@ -403,7 +403,7 @@ namespace Palladium.ViewModels.PointOfSale
                     if (PL_POSAutoPrint)
                     {
                         PrintOptionType = PrintOption.Print;
-                        await PrintSalesOrderAndQuote(IsOrderChecked, IsLBChecked, false, false, dbConstring: dbConstr);
+                        await PrintSalesOrderAndQuote(IsOrderChecked, IsLBChecked, false, false, connectionString: dbConstr);
                     }
                     else
                     {
@@ -411,7 +411,7 @@ namespace Palladium.ViewModels.PointOfSale
                         {
                             if (PrintOptionType == PrintOption.Print || PrintOptionType == PrintOption.PrinAndtPreview)
                             {
-                                await PrintSalesOrderAndQuote(IsOrderChecked, IsLBChecked, false, true, dbConstring: dbConstr);
+                                await PrintSalesOrderAndQuote(IsOrderChecked, IsLBChecked, false, true, connectionString: dbConstr);
                             }
                             else
                             {
@@ -458,12 +458,12 @@ namespace Palladium.ViewModels.PointOfSale
                             {
                                 if (merchantCopyForPrint.Any(e => e.MethodAmount > 0 && (e.IsFEFTPrintMerchantCopy || e.IsPrintMerchantCopy)))
                                 {
-                                    // The two calls print the standard and FEFT merchant copies
+                                    // The two calls print the merchant copy and the EFT customer copy
                                     // for the combined amount of the EFT tender lines that need a
                                     // copy.
                                     var merchantAmnt = merchantCopyForPrint.Where(e => e.MethodAmount > 0 && (e.IsFEFTPrintMerchantCopy || e.IsPrintMerchantCopy)).Sum(y => y.MethodAmount);
                                     await PrintMerchantCopy(merchantAmnt);
-                                    await PrintMerchantCopy(merchantAmnt, IsPrintFEFTMerchantCopy: true);
+                                    await PrintMerchantCopy(merchantAmnt, isCustomerCopy: true);
                                 }
                             }
                         }
@@ -476,7 +476,7 @@ namespace Palladium.ViewModels.PointOfSale
 
                 // The form is cleared only after a successful record. Every early return leaves
                 // the sale on screen.
-                ClearForm();
+                ClearForm(true);
                 await CheckCashBalance();
 
             }

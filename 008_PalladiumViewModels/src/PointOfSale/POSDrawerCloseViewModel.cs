@@ -9,6 +9,7 @@ using System.Collections.ObjectModel;
 using System.Linq;
 using Palladium.CustomControls;
 using Palladium.Common.Helpers;
+using Palladium.Common.Enums;
 using Palladium.Common.Shared;
 using System.IO;
 

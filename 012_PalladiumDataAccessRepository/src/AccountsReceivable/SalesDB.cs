@@ -4777,5 +4777,47 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 			}
 		}
 		#endregion PublicMethods
+
+		/// <summary>The next invoice number (the backorderable sequence shares the invoice counter).</summary>
+		public async Task<string> GetBackorderableNumber(long addIncrement) => await GetInvoiceNumber(addIncrement);
+
+		public async Task<string> GetInvoiceNumber(long addIncrement) => await NextNumber("Sales/GetInvoiceNumber/", "lngInvNumber", "IN-", addIncrement);
+
+		public async Task<string> GetOrderNumber(long addIncrement) => await NextNumber("Sales/GetOrderNumber/", "lngSONumber", "SO-", addIncrement);
+
+		/// <summary>The next return authority debit number (the debit note counter).</summary>
+		public async Task<string> GetRadNumber(long addIncrement) => await NextNumber("Sales/GetRadNumber/", "lngDNNumber", "RA-", addIncrement);
+
+		public async Task<string> GetCRNumber(long addIncrement) => await NextNumber("Sales/GetCRNumber/", "lngCRNumber", "CR-", addIncrement);
+
+		public async Task<string> GetQuoteNumber(long addIncrement) => await NextNumber("Sales/GetQuoteNumber/", "lngQuoteNumber", "QU-", addIncrement);
+
+		private async Task<string> NextNumber(string route, string counterColumn, string prefix, long addIncrement)
+		{
+			if (SharedConstants.IsApiAvail)
+				return await ServiceManager<string>.GetSingleResponseAsync(route + addIncrement);
+			return _salesService.GetNextNumber(counterColumn, prefix, addIncrement);
+		}
+
+		public async Task<bool> UpdateSalesOrdersAfterConversion(bool isSingleDA, string invoiceNumber, string userName)
+		{
+			if (SharedConstants.IsApiAvail)
+				return await ServiceManager<bool>.GetSingleResponseAsync("Sales/UpdateSalesOrdersAfterConversion/" + isSingleDA + "/" + invoiceNumber + "/" + userName);
+			return _salesService.UpdateSalesOrdersAfterConversion(isSingleDA, invoiceNumber, userName);
+		}
+
+		public async Task<int> UpdateSalesOrderDispatches(Palladium.Entities.File.UpdateSalesOrderDispatchesEntity dispatch)
+		{
+			if (SharedConstants.IsApiAvail)
+				return await ServiceManager<int>.PostResponseAsyncSingle("Sales/UpdateSalesOrderDispatches", dispatch);
+			return _salesService.UpdateSalesOrderDispatches(dispatch);
+		}
+
+		public async Task<bool> WriteSalesOrderDispatches(Palladium.Entities.File.UpdateSalesOrderDispatchesEntity dispatch)
+		{
+			if (SharedConstants.IsApiAvail)
+				return await ServiceManager<bool>.PostResponseAsyncSingle("Sales/WriteSalesOrderDispatches", dispatch);
+			return _salesService.WriteSalesOrderDispatches(dispatch);
+		}
 	}
 }

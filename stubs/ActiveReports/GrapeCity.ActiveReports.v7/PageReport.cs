@@ -131,6 +131,7 @@ namespace GrapeCity.ActiveReports.Expressions
         public override string ToString() => Expression;
         public static implicit operator ExpressionInfo(string s) => new ExpressionInfo(s);
         public static implicit operator ExpressionInfo(bool b) => new ExpressionInfo(b ? "true" : "false");
+        public static implicit operator string(ExpressionInfo e) => e?.Expression;
     }
 }
 

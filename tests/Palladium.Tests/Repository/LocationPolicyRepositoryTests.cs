@@ -83,9 +83,9 @@ namespace Palladium.Tests.Repository
         public async Task FormSetsKeepGlobalAndLocalFormsAndDropLocalOnesWithoutAGlobalName()
         {
             var db = new FormDocsDB();
-            await db.AddFormDocSet(new FormDocsEntity { GlobalDoc = true, Name = "Invoice", Type = (int)PL_INV_SO_DocType.SalesInvoice, Form = "INV1", Printer = "P1", DocDefault = true });
-            await db.AddFormDocSet(new FormDocsEntity { GlobalDoc = false, Name = "Invoice", Type = (int)PL_INV_SO_DocType.SalesInvoice, Form = "INV2", Printer = "P2" });
-            await db.AddFormDocSet(new FormDocsEntity { GlobalDoc = false, Name = "Quote", Type = (int)PL_INV_SO_DocType.SalesQuote, Form = "Q1", Printer = "P2" });
+            await db.AddFormDocSet(new FormDocsEntity { GlobalDoc = true, Name = "Invoice", Type = PL_INV_SO_DocType.SalesInvoice, Form = "INV1", Printer = "P1", DocDefault = true });
+            await db.AddFormDocSet(new FormDocsEntity { GlobalDoc = false, Name = "Invoice", Type = PL_INV_SO_DocType.SalesInvoice, Form = "INV2", Printer = "P2" });
+            await db.AddFormDocSet(new FormDocsEntity { GlobalDoc = false, Name = "Quote", Type = PL_INV_SO_DocType.SalesQuote, Form = "Q1", Printer = "P2" });
 
             var invoices = (await db.GetFormDocs(false, PL_INV_SO_DocType.SalesInvoice, true)).ToList();
             Assert.Equal(new[] { "INV2", "INV1" }, invoices.Select(f => f.Form));

@@ -5575,7 +5575,9 @@ CREATE TABLE [dbo].[tblJournalEntryDocCB] (
     [lngJourID] bigint NULL,
     [intGLNumber] nvarchar(50) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strCurrency] nvarchar(100) NULL
+    [strCurrency] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL
 )
 GO
 
@@ -23295,3 +23297,49 @@ CREATE TABLE [dbo].[tblWSProcessDocREVDT] (
 )
 GO
 
+CREATE TABLE [dbo].[tblSalesOrderDispatches] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [strSalesDocNumber] nvarchar(50) NULL,
+    [strDispatcherName] nvarchar(100) NULL,
+    [dteDispatched] datetime NULL,
+    [strStatus] nvarchar(50) NULL,
+    [intTransactionType] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityCurrency] (
+    [strCurrency] nvarchar(10) NULL,
+    [strPPCurrency] nvarchar(10) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityCustomerCat] (
+    [strCustCategory] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityCustomerLoc] (
+    [strCustName] nvarchar(255) NULL,
+    [strLocName] nvarchar(100) NULL,
+    [strSalesmanCode] nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityVendorCat] (
+    [strVendCategory] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityProjects] (
+    [strProjNumber] nvarchar(50) NULL,
+    [strProjName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strCustDesc] nvarchar(255) NULL,
+    [strCenter] nvarchar(255) NULL,
+    [uidCenterID] uniqueidentifier NULL,
+    [bitInactive] bit NULL DEFAULT 0
+)
+GO

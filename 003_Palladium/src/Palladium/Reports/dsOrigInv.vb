@@ -305,7 +305,7 @@ Public Class dsOrigInv
             MyBase.Columns.Add(Me.columnTaxAmount)
             Me.columnLineTotal = New Global.System.Data.DataColumn("LineTotal", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnLineTotal)
-            Me.columnRevisionNumber = New Global.System.Data.DataColumn("RevisionNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnRevisionNumber = New Global.System.Data.DataColumn("RevisionNumber", GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRevisionNumber)
             Me.columnuidTransactionFieldID = New Global.System.Data.DataColumn("uidTransactionFieldID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnuidTransactionFieldID)
@@ -450,10 +450,10 @@ Public Class dsOrigInv
             End Set
         End Property
 
-        Public Property RevisionNumber() As String
+        Public Property RevisionNumber() As Integer
             Get
                 Try 
-                    Return CType(Me(Me.tabletblInvDocDT.RevisionNumberColumn),String)
+                    Return CType(Me(Me.tabletblInvDocDT.RevisionNumberColumn),Integer)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("The value for column 'RevisionNumber' in table 'tblInvDocDT' is DBNull.", e)
                 End Try

@@ -90,7 +90,7 @@ namespace Palladium.Views.AccountsReceivable
         {
             var inventoryPickerViewModel = new InventoryPickerViewModel(InventoryTypeFind.PartNumber, "", partNumber,
                                                                         false, "REGULAR", "", false, false, "", false, false);
-            inventoryPickerViewModel.CurrentPricelistDate = Settings.mSysVariables.dteSessionDate;
+            inventoryPickerViewModel.CurrentPricelistDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate;
             inventoryPickerViewModel.SelectionMode = EnumHelper.GetDescriptionAttribute(SelectionType.MultiSelection, true);
 
             inventoryPickerViewModel.InitializeData(true);

@@ -15,6 +15,7 @@ using System.Xml;
 using NorreLio.Palladium.Common.Settings;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
+using Palladium.Common.Enums;
 
 namespace Palladium.ViewModels.ViewModels.PointOfSale
 {
@@ -343,7 +344,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
                 // were sent.
                 var serObject = Palladium.Common.Helpers.Extensions.JSONSerilaize<POSDrawerAssignHelper>(posDrawerAssign);
 
-                bool recordsSaved = _pOSDrawersDB.SavePOSDrawerAssign(posDrawerAssign).Result;
+                string recordsSaved = _pOSDrawersDB.SavePOSDrawerAssign(posDrawerAssign).Result;
 
                 // The offline copy is written whatever recordsSaved returns. A failed save still
                 // queues the assignment on a terminal.

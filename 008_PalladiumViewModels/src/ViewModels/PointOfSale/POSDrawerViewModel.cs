@@ -720,7 +720,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
         /// </summary>
         public void FindAccountRecieptClick()
         {
-            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.POSPAccount, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
+            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.Receipt, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
             if (EventAccountPicker != null)
             {
                 var res = EventAccountPicker(accountPickerViewModel);
@@ -737,7 +737,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
 
         public void FindPettyCashClick()
         {
-            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.CashAccount, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
+            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.BankTransferFrom, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
             if (EventAccountPicker != null)
             {
                 var res = EventAccountPicker(accountPickerViewModel);
@@ -752,7 +752,7 @@ namespace Palladium.ViewModels.ViewModels.PointOfSale
 
         public void FindOverShortClick()
         {
-            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.OverShort, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
+            accountPickerViewModel = new AccountPickerViewModel(Palladium.Common.Enums.AcctToFind.Expense, false, false, "", "", mEnums.PL_DepartmentReq.No, null, false, "");
             if (EventAccountPicker != null)
             {
                 var res = EventAccountPicker(accountPickerViewModel);

@@ -24,15 +24,15 @@ namespace Palladium.Tests.Repository.Customers
             var db = new CustomerTradingTimesDB();
             var rows = new List<CustomerTradingTimesEntity>
             {
-                new CustomerTradingTimesEntity { CustName = "C1", Day = "Monday", FromTime = DateTime.Today.AddHours(8.5), ToTime = DateTime.Today.AddHours(17), EnqType = "Delivery", IsEnabled = true },
-                new CustomerTradingTimesEntity { CustName = "C1", Day = "Tuesday", FromTime = DateTime.Today.AddHours(9), ToTime = DateTime.Today.AddHours(12), EnqType = "Delivery", IsEnabled = false },
-                new CustomerTradingTimesEntity { CustName = "C1", Day = "Monday", FromTime = DateTime.Today.AddHours(7), ToTime = DateTime.Today.AddHours(18), EnqType = "Trading", IsEnabled = true },
+                new CustomerTradingTimesEntity { CustName = "C1", Day = "Monday", FromTime = TimeSpan.FromHours(8.5), ToTime = TimeSpan.FromHours(17), EnqType = "Delivery", IsEnabled = true },
+                new CustomerTradingTimesEntity { CustName = "C1", Day = "Tuesday", FromTime = TimeSpan.FromHours(9), ToTime = TimeSpan.FromHours(12), EnqType = "Delivery", IsEnabled = false },
+                new CustomerTradingTimesEntity { CustName = "C1", Day = "Monday", FromTime = TimeSpan.FromHours(7), ToTime = TimeSpan.FromHours(18), EnqType = "Trading", IsEnabled = true },
             };
 
             Assert.Equal(3, await db.AddCustomerTradingTimes(rows));
             var found = (await db.FindCustomerTradingTimes("C1")).ToList();
             Assert.Equal(3, found.Count);
-            Assert.Equal(new TimeSpan(8, 30, 0), found[0].FromTime.TimeOfDay);
+            Assert.Equal(new TimeSpan(8, 30, 0), found[0].FromTime);
             Assert.Equal(new[] { "Monday" }, (await db.GetCustomerEnabledDaysByEnquiryType("C1", "Delivery")).Select(d => d.Day));
 
             await db.DeleteCustomerTradingTimes("C1");

@@ -81,7 +81,7 @@ namespace Palladium.Tests.Repository.Inventory
         {
             var result = await new InvRepackingDB().FileRecordInvRepacking(Repack(11));
 
-            Assert.Contains("RICE25", result.ExceptionData);
+            Assert.Contains("RICE25", result.ExceptionData.Message);
             Assert.Equal(10m, Value("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'RICE25'"));
             Assert.Equal(0m, Value("SELECT COUNT(*) FROM tblJournal"));
             Assert.Equal(0m, Value("SELECT COUNT(*) FROM tblInvRepackDoc"));

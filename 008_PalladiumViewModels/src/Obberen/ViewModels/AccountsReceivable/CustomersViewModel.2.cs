@@ -91,7 +91,7 @@ namespace Palladium.ViewModels.AccountsReceivable
               // what is written and stops older rows from matching.
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Sunday.ToString(), FromTime = TradingFromSun.TimeOfDay, ToTime = TradingToSun.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradSun });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Monday.ToString(), FromTime = TradingFromMon.TimeOfDay, ToTime = TradingToMon.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradMon });
-              custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Tusday.ToString(), FromTime = TradingFromTue.TimeOfDay, ToTime = TradingToTue.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradTue });
+              custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Tuesday.ToString(), FromTime = TradingFromTue.TimeOfDay, ToTime = TradingToTue.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradTue });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Wednesday.ToString(), FromTime = TradingFromWed.TimeOfDay, ToTime = TradingToWed.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradWed });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Thursday.ToString(), FromTime = TradingFromThu.TimeOfDay, ToTime = TradingToThu.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradThu });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Friday.ToString(), FromTime = TradingFromFri.TimeOfDay, ToTime = TradingToFri.TimeOfDay, EnqType = EnquiryType.Trading.ToString(), IsEnabled = chkTradFri });
@@ -100,7 +100,7 @@ namespace Palladium.ViewModels.AccountsReceivable
               // The delivery rows repeat the trading pattern and are told apart only by EnqType.
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Sunday.ToString(), FromTime = DelFromSun.TimeOfDay, ToTime = DelToSun.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelSun });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Monday.ToString(), FromTime = DelFromMon.TimeOfDay, ToTime = DelToMon.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelMon });
-              custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Tusday.ToString(), FromTime = DelFromTue.TimeOfDay, ToTime = DelToTue.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelTue });
+              custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Tuesday.ToString(), FromTime = DelFromTue.TimeOfDay, ToTime = DelToTue.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelTue });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Wednesday.ToString(), FromTime = DelFromWed.TimeOfDay, ToTime = DelToWed.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelWed });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Thursday.ToString(), FromTime = DelFromThu.TimeOfDay, ToTime = DelToThu.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelThu });
               custEnq.Add(new CustomerTradingTimesEntity { CustName = CustomerNumber, Day = EnquiryDays.Friday.ToString(), FromTime = DelFromFri.TimeOfDay, ToTime = DelToFri.TimeOfDay, EnqType = EnquiryType.Delivery.ToString(), IsEnabled = chkDelFri });
@@ -162,7 +162,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             IsTradingFromMonEnabled = eachCustEnq.IsEnabled;
                             IsTradingToMonEnabled = eachCustEnq.IsEnabled;
                         }
-                        else if (eachCustEnq.Day == EnquiryDays.Tusday.ToString())
+                        else if (eachCustEnq.Day == EnquiryDays.Tuesday.ToString())
                         {
                             if (eachCustEnq.IsEnabled)
                             {
@@ -246,7 +246,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             IsDelFromMonEnabled = eachCustEnq.IsEnabled;
                             IsDelToMonEnabled = eachCustEnq.IsEnabled;
                         }
-                        else if (eachCustEnq.Day == EnquiryDays.Tusday.ToString())
+                        else if (eachCustEnq.Day == EnquiryDays.Tuesday.ToString())
                         {
                             if (eachCustEnq.IsEnabled)
                             {
