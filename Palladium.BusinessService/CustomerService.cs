@@ -13,7 +13,7 @@ namespace Palladium.BusinessService
     /// </summary>
     public class CustomerService : ServiceBase
     {
-        internal const string Map = "strCustName=CustomerName,strCustDesc=Description,strCustCategory=Category,intGLNumberAR=ARAccount,intGLNumberDeposit=DepositAccount,imgPicture=Picture,strVAT=,intDept=Department,uID=";
+        internal const string Map = "strCustName=CustomerName,strCustDesc=Description,strCustCategory=Category,intGLNumberAR=ARAccount,intGLNumberDeposit=DepositAccount,imgPicture=Picture,intDept=Department,uID=";
 
         public CustomerService()
         {
@@ -142,7 +142,7 @@ namespace Palladium.BusinessService
         /// <summary>The files kept with the customer.</summary>
         public IEnumerable<CustomSalesPersonFEntity> GetCustomerFilesList(string CustomerName)
         {
-            return Query<CustomSalesPersonFEntity>("SELECT * FROM tblCustomerF WHERE strCustName = @SQCustName ORDER BY strFileName", new { SQCustName = CustomerName }, "strCustName=VendName,imgFile=ImageFile,dteModified=Modified,lngSize=Size");
+            return Query<CustomSalesPersonFEntity>("SELECT * FROM tblCustomerF WHERE strCustName = @SQCustName ORDER BY strFileName", new { SQCustName = CustomerName }, "strCustName=VendName,imgFile=ImageFile,dteModified=Modified,intSize=Size");
         }
 
         /// <summary>
@@ -167,7 +167,7 @@ namespace Palladium.BusinessService
                 SaveRows(db, "tblCustomerExWT", key, customer.CustomerExWTList, "strCustName=CustName,strTaxName=TaxName", customer.CustomerName);
                 SaveRows(db, "tblCustomerLoc", key, customer.CustomerLocList, "strCustName=CustomerName,strLocName=LocationName", customer.CustomerName);
                 SaveRows(db, "tblCustomersT", key, customer.CustomersTList, "strCustName=CustName", customer.CustomerName);
-                SaveRows(db, "tblCustomerF", key, customer.FilesList, "strCustName=VendName,imgFile=ImageFile,dteModified=Modified,lngSize=Size", customer.CustomerName);
+                SaveRows(db, "tblCustomerF", key, customer.FilesList, "strCustName=VendName,imgFile=ImageFile,dteModified=Modified,intSize=Size", customer.CustomerName);
                 if (customer.CustomerItemsData != null)
                 {
                     db.Execute("DELETE FROM tblInvCust WHERE strCustName = @SQCustName", key);
@@ -176,7 +176,7 @@ namespace Palladium.BusinessService
                             new { strPartNumber = item.PartNumber, strCustName = customer.CustomerName, strItemCode = item.ItemCode, strItemDesc = item.ItemDesc });
                 }
                 db.Execute("DELETE FROM tblCustomerCenter WHERE strCustName = @SQCustName", key);
-                if (customer.CenterID != Guid.Empty)
+                if ((customer.CenterID ?? Guid.Empty) != Guid.Empty)
                     db.Execute("INSERT INTO tblCustomerCenter (strCustName, uidCenterID) VALUES (@SQCustName, @SQCenter)", new { SQCustName = customer.CustomerName, SQCenter = customer.CenterID });
                 db.Commit();
             }

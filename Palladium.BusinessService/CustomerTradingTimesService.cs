@@ -13,6 +13,23 @@ namespace Palladium.BusinessService
 
         public IEnumerable<CustomerTradingTimesEntity> FindCustomerTradingTimes(string custName) => Rows(Table("spFindCustomerTradingTimes", new { SQstrCustName = custName }));
 
+        /// <summary>A customer's trading (or delivery) hours on one day, the day numbered "1" for Sunday to "7" for Saturday; an empty entity where none are stored.</summary>
+        public CustomerTradingTimesEntity GetCustomerTradingTimes(string custName, string day) => DayTimes(custName, day, "Trading");
+
+        public CustomerTradingTimesEntity GetCustomerDelTimes(string custName, string day) => DayTimes(custName, day, "Delivery");
+
+        private CustomerTradingTimesEntity DayTimes(string custName, string day, string enqType)
+        {
+            string dayName = ((Palladium.Common.Enums.EnquiryDays)(int.Parse(day) - 1)).ToString();
+            var entity = Rows(Table("SELECT * FROM tblCustomerTradingTimes WHERE strCustName = @SQstrCustName AND strEnqType = @SQstrEnqType AND strDay = @SQstrDay", new { SQstrCustName = custName, SQstrEnqType = enqType, SQstrDay = dayName })).FirstOrDefault() ?? new CustomerTradingTimesEntity();
+            if (entity.Day != null)
+            {
+                entity.Tfrom = new DateTime(1900, 1, 1).Add(entity.FromTime);
+                entity.Tto = new DateTime(1900, 1, 1).Add(entity.ToTime);
+            }
+            return entity;
+        }
+
         public int DeleteCustomerTradingTimes(string customerName) => Execute("spDeleteCustomerTradingTimesByCustomer", new { SQstrCustName = customerName });
 
         /// <summary>Adds the rows in one transaction; the number added.</summary>

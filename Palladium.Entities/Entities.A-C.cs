@@ -841,8 +841,8 @@ namespace Palladium.Entities
         public decimal TransactionValue { get => _transactionValue; set => Set(ref _transactionValue, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _createdAt;
-        public string CreatedAt { get => _createdAt; set => Set(ref _createdAt, value); }
+        private DateTime? _createdAt;
+        public DateTime? CreatedAt { get => _createdAt; set => Set(ref _createdAt, value); }
         private DateTime? _systemDate;
         public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
     }
@@ -2569,8 +2569,8 @@ namespace Palladium.Entities
         public byte[] ImageFile { get => _imageFile; set => Set(ref _imageFile, value); }
         private DateTime? _modified;
         public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
-        private int _type;
-        public int Type { get => _type; set => Set(ref _type, value); }
+        private string _type;
+        public string Type { get => _type; set => Set(ref _type, value); }
         private long _size;
         public long Size { get => _size; set => Set(ref _size, value); }
         private string _userName;
@@ -2787,8 +2787,8 @@ namespace Palladium.Entities
         public List<InvoiceDocEntity> InvoiceDocListCopy { get => _invoiceDocListCopy; set => Set(ref _invoiceDocListCopy, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
-        private string _department;
-        public string Department { get => _department; set => Set(ref _department, value); }
+        private int? _department;
+        public int? Department { get => _department; set => Set(ref _department, value); }
         private string _currency;
         public string Currency { get => _currency; set => Set(ref _currency, value); }
         private string _parentCust;
@@ -2813,8 +2813,8 @@ namespace Palladium.Entities
         public string Fax { get => _fax; set => Set(ref _fax, value); }
         private string _email;
         public string Email { get => _email; set => Set(ref _email, value); }
-        private decimal _vAT;
-        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
+        private string _vAT;
+        public string VAT { get => _vAT; set => Set(ref _vAT, value); }
         private string _cK;
         public string CK { get => _cK; set => Set(ref _cK, value); }
         private int _delMethod;
@@ -2865,10 +2865,10 @@ namespace Palladium.Entities
         public string Field11 { get => _field11; set => Set(ref _field11, value); }
         private string _field12;
         public string Field12 { get => _field12; set => Set(ref _field12, value); }
-        private DateTime? _field13;
-        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
-        private DateTime? _field14;
-        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
+        private bool _field13;
+        public bool Field13 { get => _field13; set => Set(ref _field13, value); }
+        private bool _field14;
+        public bool Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _field15;
         public bool Field15 { get => _field15; set => Set(ref _field15, value); }
         private bool _field16;
@@ -2927,22 +2927,22 @@ namespace Palladium.Entities
         public int NAPrintMethod { get => _nAPrintMethod; set => Set(ref _nAPrintMethod, value); }
         private string _delMethodCode;
         public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
-        private List<string> _customerChildrens;
-        public List<string> CustomerChildrens { get => _customerChildrens; set => Set(ref _customerChildrens, value); }
+        private string _customerChildrens;
+        public string CustomerChildrens { get => _customerChildrens; set => Set(ref _customerChildrens, value); }
         private string _salesName;
         public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
-        private Guid _centerID;
-        public Guid CenterID { get => _centerID; set => Set(ref _centerID, value); }
+        private Guid? _centerID;
+        public Guid? CenterID { get => _centerID; set => Set(ref _centerID, value); }
         private string _profitCenters;
         public string ProfitCenters { get => _profitCenters; set => Set(ref _profitCenters, value); }
         private bool _pL_HistoryOn;
         public bool PL_HistoryOn { get => _pL_HistoryOn; set => Set(ref _pL_HistoryOn, value); }
-        private string _currentYrStarts;
-        public string CurrentYrStarts { get => _currentYrStarts; set => Set(ref _currentYrStarts, value); }
-        private string _customerInvoiceCopy;
-        public string CustomerInvoiceCopy { get => _customerInvoiceCopy; set => Set(ref _customerInvoiceCopy, value); }
-        private string _oldCustomerInvoiceCopy;
-        public string OldCustomerInvoiceCopy { get => _oldCustomerInvoiceCopy; set => Set(ref _oldCustomerInvoiceCopy, value); }
+        private DateTime _currentYrStarts;
+        public DateTime CurrentYrStarts { get => _currentYrStarts; set => Set(ref _currentYrStarts, value); }
+        private List<CustomerInvoice> _customerInvoiceCopy;
+        public List<CustomerInvoice> CustomerInvoiceCopy { get => _customerInvoiceCopy; set => Set(ref _customerInvoiceCopy, value); }
+        private List<CustomerInvoice> _oldCustomerInvoiceCopy;
+        public List<CustomerInvoice> OldCustomerInvoiceCopy { get => _oldCustomerInvoiceCopy; set => Set(ref _oldCustomerInvoiceCopy, value); }
         private byte[] _picture;
         public byte[] Picture { get => _picture; set => Set(ref _picture, value); }
         private string _oldName;
@@ -2989,8 +2989,8 @@ namespace Palladium.Entities
         public decimal CreditLimitOverride { get => _creditLimitOverride; set => Set(ref _creditLimitOverride, value); }
         private decimal _creditLimit;
         public decimal CreditLimit { get => _creditLimit; set => Set(ref _creditLimit, value); }
-        private string _department;
-        public string Department { get => _department; set => Set(ref _department, value); }
+        private int? _department;
+        public int? Department { get => _department; set => Set(ref _department, value); }
         private string _taxCode;
         public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private decimal _balDueF;
@@ -3179,10 +3179,10 @@ namespace Palladium.Entities
         public bool IsInvWorkflowSO { get => _isInvWorkflowSO; set => Set(ref _isInvWorkflowSO, value); }
         private string _rSTTerminalSync;
         public string RSTTerminalSync { get => _rSTTerminalSync; set => Set(ref _rSTTerminalSync, value); }
-        private DateTime? _field13;
-        public DateTime? Field13 { get => _field13; set => Set(ref _field13, value); }
-        private DateTime? _field14;
-        public DateTime? Field14 { get => _field14; set => Set(ref _field14, value); }
+        private bool _field13;
+        public bool Field13 { get => _field13; set => Set(ref _field13, value); }
+        private bool _field14;
+        public bool Field14 { get => _field14; set => Set(ref _field14, value); }
         private bool _field15;
         public bool Field15 { get => _field15; set => Set(ref _field15, value); }
         private bool _field16;
@@ -3253,8 +3253,8 @@ namespace Palladium.Entities
         public string Country { get => _country; set => Set(ref _country, value); }
         private string _salesName;
         public string SalesName { get => _salesName; set => Set(ref _salesName, value); }
-        private decimal _distance;
-        public decimal Distance { get => _distance; set => Set(ref _distance, value); }
+        private decimal? _distance;
+        public decimal? Distance { get => _distance; set => Set(ref _distance, value); }
         private string _delRouteCode;
         public string DelRouteCode { get => _delRouteCode; set => Set(ref _delRouteCode, value); }
         private string _number;
@@ -3391,8 +3391,8 @@ namespace Palladium.Entities
         public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
         private DateTime? _journalDate;
         public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
-        private long _custPayID;
-        public long CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
+        private long? _custPayID;
+        public long? CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
         private int _transType;
         public int TransType { get => _transType; set => Set(ref _transType, value); }
         private bool _reversed;

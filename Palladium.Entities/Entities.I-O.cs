@@ -1945,8 +1945,8 @@ namespace Palladium.Entities
         public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
         private bool _shipmentsAuditTrail;
         public bool ShipmentsAuditTrail { get => _shipmentsAuditTrail; set => Set(ref _shipmentsAuditTrail, value); }
-        private long _invTrackID;
-        public long InvTrackID { get => _invTrackID; set => Set(ref _invTrackID, value); }
+        private long? _invTrackID;
+        public long? InvTrackID { get => _invTrackID; set => Set(ref _invTrackID, value); }
         private string _ordDocID;
         public string OrdDocID { get => _ordDocID; set => Set(ref _ordDocID, value); }
         private string _account;

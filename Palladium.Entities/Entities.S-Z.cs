@@ -2338,10 +2338,10 @@ namespace Palladium.Entities
         public bool DefVendors { get => _defVendors; set => Set(ref _defVendors, value); }
         private bool _isHP;
         public bool IsHP { get => _isHP; set => Set(ref _isHP, value); }
-        private string _dayNo;
-        public string DayNo { get => _dayNo; set => Set(ref _dayNo, value); }
-        private string _month1;
-        public string Month1 { get => _month1; set => Set(ref _month1, value); }
+        private int _dayNo;
+        public int DayNo { get => _dayNo; set => Set(ref _dayNo, value); }
+        private int _month1;
+        public int Month1 { get => _month1; set => Set(ref _month1, value); }
         private string _descript;
         public string Descript { get => _descript; set => Set(ref _descript, value); }
     }

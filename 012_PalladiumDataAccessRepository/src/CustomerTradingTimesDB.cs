@@ -42,6 +42,26 @@ namespace Palladium.DataAccess.Repository
             }
         }
         /// <summary>
+        /// A customer's trading hours on one day ("1" Sunday to "7" Saturday).
+        /// </summary>
+        public async Task<CustomerTradingTimesEntity> GetCustomerTradingTimes(string custName, string day)
+        {
+            return SharedConstants.IsApiAvail
+                ? await ServiceManager<CustomerTradingTimesEntity>.GetSingleResponseAsync("CustomerTradingTimes/GetCustomerTradingTimes/" + custName + "/" + day)
+                : _customerTradingTimesService.GetCustomerTradingTimes(custName, day);
+        }
+
+        /// <summary>
+        /// A customer's delivery hours on one day ("1" Sunday to "7" Saturday).
+        /// </summary>
+        public async Task<CustomerTradingTimesEntity> GetCustomerDelTimes(string custName, string day)
+        {
+            return SharedConstants.IsApiAvail
+                ? await ServiceManager<CustomerTradingTimesEntity>.GetSingleResponseAsync("CustomerTradingTimes/GetCustomerDelTimes/" + custName + "/" + day)
+                : _customerTradingTimesService.GetCustomerDelTimes(custName, day);
+        }
+
+        /// <summary>
         /// Removes the trading times stored for one customer name and returns the int result from
         /// whichever side handles the call.
         /// </summary>

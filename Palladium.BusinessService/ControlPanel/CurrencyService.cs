@@ -14,6 +14,9 @@ namespace Palladium.BusinessService.ControlPanel
 
         public IEnumerable<CurrencyEntity> GetCurrenciesADO() => Query<CurrencyEntity>("SELECT * FROM tblCurrency WHERE ISNULL(bitInactive, 0) = 0 ORDER BY strCurrency", null, Map);
 
+        /// <summary>The currency with its latest exchange rate and that rate's date (tblCurrencyExc).</summary>
+        public CurrencyEntity GetCurrencyDetailsByCur(string currency) => Single<CurrencyEntity>("SELECT tblCurrency.*, (SELECT TOP 1 decRate FROM tblCurrencyExc WHERE strCurrency = @SQCurrency ORDER BY dteDate DESC) AS ExRate, (SELECT MAX(dteDate) FROM tblCurrencyExc WHERE strCurrency = @SQCurrency) AS ExTime FROM tblCurrency WHERE strCurrency = @SQCurrency", new { SQCurrency = currency }, Map) ?? new CurrencyEntity();
+
         public IEnumerable<CurrencyEntity> GetAllCurrencies() => Query<CurrencyEntity>("SELECT * FROM tblCurrency ORDER BY strCurrency", null, Map);
 
         public string AddCurrency(CurrencyEntity CurrencyEntity)

@@ -222,6 +222,9 @@ namespace Palladium.BusinessService.ControlPanel
         public bool DeleteTerm(string term) => Execute("DELETE FROM tblTerms WHERE strTerm = @SQTermName", new { SQTermName = term }) > 0;
 
         public bool GetARReciptsOnSalesOrder() => Scalar<bool>("SELECT TOP 1 ISNULL(bitARReceiptsOnSalesOrder, 0) FROM tblCoOpts");
+
+        /// <summary>The term flagged COD (the customers screen's payment terms COD), or an empty term.</summary>
+        public TermEntity GetCodTerms() => Single<TermEntity>("SELECT TOP 1 * FROM tblTerms WHERE bitCOD = 1 ORDER BY strTerm", null, "bitIsHP=IsHP,bitCOD=COD") ?? new TermEntity();
     }
 
     /// <summary>Who is connected to the company database, and ending their connections or sessions.</summary>

@@ -11,6 +11,9 @@ namespace Palladium.BusinessService.ControlPanel
     {
         private const string Map = SplitPaymentsService.TenderMap + ",intPortNum=PortNumber,strPEDId=PEDIdList,bitAccount=IsAccount,bitLayBy=IsLayBy";
 
+        /// <summary>The tender type of that name (tblTenderTypes holds no type column; the type names the caller's kind of list), or null.</summary>
+        public TenderTypesEntity GetTenderTypeByNameAndType(string name, string type) => Single<TenderTypesEntity>("SELECT tblTenderTypes.*, strName AS TenderName FROM tblTenderTypes WHERE strName = @SQName", new { SQName = name }, Map);
+
         public IEnumerable<TenderTypesEntity> GetAllTenderTypes()
         {
             return Query<TenderTypesEntity>("SELECT tblTenderTypes.*, ISNULL((SELECT strCurrency FROM tblAccounts WHERE tblAccounts.intGLNumber = tblTenderTypes.intGLNumber), '') AS CurrencyCode FROM tblTenderTypes ORDER BY intDisplayOrder, strName", null, Map);

@@ -25,7 +25,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 			{
 				// The property-changed callback is static, so it casts the owner back to the view
 				// model to reach the instance handler.
-				var vm = (CustomersViewModel)d;
+				var vm = (CustomersViewModel)(object)d;
 				vm.IsFixedChecked_Changed();
 			}));
 
@@ -192,7 +192,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 			"SalesHistoryEntity", typeof(List<CustomerInvoice>), typeof(CustomersViewModel),
 			new PropertyMetadata(null, (d, e) =>
 			{
-				var vm = (CustomersViewModel)d;
+				var vm = (CustomersViewModel)(object)d;
 				vm.SalesHistoryEntity_Changed();
 			}));
 

@@ -432,7 +432,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 _isFixedChecked = value;
                 RaisePropertyChanged(() => IsFixedChecked);
-                TradeDiscountTypeChanged();
+                IsFixedChecked_Changed();
             }
         }
 

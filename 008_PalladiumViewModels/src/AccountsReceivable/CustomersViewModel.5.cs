@@ -303,12 +303,12 @@ namespace Palladium.ViewModels.AccountsReceivable
             AddHistoryCommand = new RelayCommand(AddHistory);
             DeleteHistoryCommand = new RelayCommand(DeleteHistory);
             CustomerItemsEntities = new ObservableCollection<InvCustomerEntity>();
-            CategoryCommand = new RelayCommand(CategoryCommandClick);
-            ProfitCenterCommand = new RelayCommand(ProfitCenterCommandClick);
+            CategoryCommand = new RelayCommand(GetCategoryCustomerAsync);
+            ProfitCenterCommand = new RelayCommand(GetBusinessUnitCentersAsync);
             CODTermNames = new ObservableCollection<string>();
             SelectedTenderTypesCombo = new TenderTypesEntity();
             SelectedTermsCombo = new TermEntity();
-            NudCreditLimitOverrideLostFocus = new RelayCommand(NudCreditLimitOverrideLostFocusChanged);
+            NudCreditLimitOverrideLostFocus = new RelayCommand(TempCreditMessageAsync);
 
             AllTradeDiscountMatrix = new ObservableCollection<TradeDiscountMatrixEntity>();
             TenderTypes = new ObservableCollection<TenderTypesEntity>();
@@ -330,7 +330,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             SelectedLinkedCustomerData = new ObservableCollection<CustomerEntity>();
             SelectedCustomerContacts = new ObservableCollection<CustomerContactsEntity>();
             AllShippingLocations = new ObservableCollection<CustomerLocEntity>();
-            PointsCollectionBarChart = new PointsCollectionBarChart();
+            PointsCollectionBarChart = new Summary.PointsCollectionBarChart();
             NAPrintMethodsText = new ObservableCollection<string>();
             DelMethodsText = new ObservableCollection<string>();
             SaveCustomerDetailsCommand = new RelayCommand(SaveCustomerDetails);
@@ -578,7 +578,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // OldCurrency is only null if set so elsewhere. In this file it starts empty and
                 // is reset to empty on edit.
                 if (OldCurrency != null) SelectedCurrencyText = OldCurrency;
-                MessageBoxResult resultTradingTimes = WPFMessageBox.Show("The Local and Foreign currencies of Linked Customers are updated automatically according to central Customer. To edit this, first un-link these customers from the Customer maintenance screen.", "Customers Linked", System.Windows.MessageBoxButton.OK);
+                MessageBoxResult resultTradingTimes = MessageBox.Show("The Local and Foreign currencies of Linked Customers are updated automatically according to central Customer. To edit this, first un-link these customers from the Customer maintenance screen.", "Customers Linked", System.Windows.MessageBoxButton.OK);
                 return;
             }
 
@@ -895,48 +895,6 @@ namespace Palladium.ViewModels.AccountsReceivable
                 DelToSat = Convert.ToDateTime(null);
             else
                 DelToSat = customerDelTimesEntity.Tto;
-        }
-
-        /// <summary>
-        /// Command of Category  
-        /// </summary>
-        public async void CategoryCommandClick()
-        {
-            try
-            {
-                // CategoryId is set before the category form opens, so the form reads it when the
-                // event is raised.
-                CategoryId = 1;
-                // The category description is looked up only for a non-empty category. Otherwise
-                // the empty or null value is passed through unchanged.
-                CategoryName = !string.IsNullOrEmpty(SelectedCustomerCategory) ? _categoryDB.GetCategoryDetailsByName("R", SelectedCustomerCategory).CatDescription : SelectedCustomerCategory;
-                if (EventOpenCategoryForm != null)
-                    EventOpenCategoryForm();
-            }
-            catch (Exception exc)
-            {
-                ErrorDialog.ShowDialog(exc, false);
-            }
-        }
-
-        /// <summary>
-        /// Command of Profit center 
-        /// </summary>
-        private async void ProfitCenterCommandClick()
-        {
-            try
-            {
-                // The current profit centre description is copied into ProfitCenter before the
-                // form opens, so the form starts from it.
-                ProfitCenter = ProfitCenterDesc;
-                if (EventOpenProfitCenterForm != null)
-                    EventOpenProfitCenterForm();
-
-            }
-            catch (Exception exc)
-            {
-                ErrorDialog.ShowDialog(exc, false);
-            }
         }
 
         #endregion

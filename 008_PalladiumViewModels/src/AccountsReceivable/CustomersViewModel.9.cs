@@ -374,7 +374,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 						XAxisValue = date.ToString("MMM") + " " + Convert.ToString(item.Year).Substring(2, 2);
 						// Points are appended without clearing, so calling this twice duplicates
 						// the chart bars.
-						PointsCollectionBarChart.Add(new BarChartCollection.ChartPoint(XAxisValue, Convert.ToDecimal(item.TotalSales)));
+						PointsCollectionBarChart.Add(new Summary.ChartPoint(XAxisValue, Convert.ToDecimal(item.TotalSales)));
 					}
 				}
 			}

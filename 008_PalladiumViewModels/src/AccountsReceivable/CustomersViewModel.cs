@@ -478,7 +478,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             get { return _limitOverrideExpiryDate; }
             // DateTime equality compares ticks only and ignores Kind, so a value that differs only
             // in Kind does not trigger LimitOverrideExpiryDateChanged.
-            set { if (_limitOverrideExpiryDate == value) { return; }_limitOverrideExpiryDate = value; RaisePropertyChanged(() => LimitOverrideExpiryDate); LimitOverrideExpiryDateChanged(); }
+            set { if (_limitOverrideExpiryDate == value) { return; }_limitOverrideExpiryDate = value; RaisePropertyChanged(() => LimitOverrideExpiryDate); CheckExpiryDateAsync(); }
         }
 
         private OptionFieldsEntity _optionFields;

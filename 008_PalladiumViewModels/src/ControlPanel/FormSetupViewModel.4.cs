@@ -60,7 +60,7 @@ namespace Palladium.ViewModels.ControlPanel
         private int _CboHPCSSelectedIndex = -1;
         private int _CboPISelectedIndex = -1;
         private int _CboPOSelectedIndex = -1;
-        private int _CboPOSSSelectedIndex = -1;
+        private int _CboPOSSelectedIndex = -1;
         private int _CboPOSSOSelectedIndex = -1;
         private int _CboPOSSQSelectedIndex = -1;
         private int _CboPOSLBSelectedIndex = -1;

@@ -3,6 +3,7 @@ using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Shared;
 using System;
 using Microsoft.VisualBasic;
+using Constants = Microsoft.VisualBasic.Constants;
 using Palladium.CustomControls;
 using System.Windows;
 using GalaSoft.MvvmLight.Command;

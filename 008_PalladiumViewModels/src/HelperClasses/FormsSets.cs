@@ -13,7 +13,7 @@ namespace Palladium.ViewModels.HelperClasses
     /// (clFormsSets in the main program reads the same rows). For a machine its own value wins over
     /// the global one; an empty value means none is set and the caller takes its built-in form.
     /// </summary>
-    public class FormsSets
+    public partial class FormsSets
     {
         // Document key -> column in tblForms (the unnamed colNN columns sit where clFormsSets reads them).
         private static readonly Dictionary<string, string> FormColumns = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase)
@@ -70,19 +70,19 @@ namespace Palladium.ViewModels.HelperClasses
             _connectionString = pConnectionString;
         }
 
-        public string POS { get { return Form("POS"); } }
-        public string POSSO { get { return Form("POSSO"); } }
-        public string POSSQ { get { return Form("POSSQ"); } }
-        public string POSLB { get { return Form("POSLB"); } }
-        public string POSDE { get { return Form("POSDE"); } }
-        public string POSMR { get { return Form("POSMR"); } }
-        public string POSCD { get { return Form("POSCD"); } }
-        public string POSVP { get { return Form("POSVP"); } }
-        public string POSRC { get { return Form("POSRC"); } }
-        public string POSRCCopy { get { return Form("POSRCCopy"); } }
-        public string ReceivablesEmailCN { get { return Form("ReceivablesEmailCN"); } }
-        public string ReceivablesEmailRC { get { return Form("ReceivablesEmailRC"); } }
-        public string ReceivablesEmailST { get { return Form("ReceivablesEmailST"); } }
+        public string POS { get { return Form("POS"); } set { _forms["POS"] = value; } }
+        public string POSSO { get { return Form("POSSO"); } set { _forms["POSSO"] = value; } }
+        public string POSSQ { get { return Form("POSSQ"); } set { _forms["POSSQ"] = value; } }
+        public string POSLB { get { return Form("POSLB"); } set { _forms["POSLB"] = value; } }
+        public string POSDE { get { return Form("POSDE"); } set { _forms["POSDE"] = value; } }
+        public string POSMR { get { return Form("POSMR"); } set { _forms["POSMR"] = value; } }
+        public string POSCD { get { return Form("POSCD"); } set { _forms["POSCD"] = value; } }
+        public string POSVP { get { return Form("POSVP"); } set { _forms["POSVP"] = value; } }
+        public string POSRC { get { return Form("POSRC"); } set { _forms["POSRC"] = value; } }
+        public string POSRCCopy { get { return Form("POSRCCopy"); } set { _forms["POSRCCopy"] = value; } }
+        public string ReceivablesEmailCN { get { return Form("ReceivablesEmailCN"); } set { _forms["ReceivablesEmailCN"] = value; } }
+        public string ReceivablesEmailRC { get { return Form("ReceivablesEmailRC"); } set { _forms["ReceivablesEmailRC"] = value; } }
+        public string ReceivablesEmailST { get { return Form("ReceivablesEmailST"); } set { _forms["ReceivablesEmailST"] = value; } }
 
         // A warehouse form: this machine's, else the global one, else the built-in layout.
         public string TKNew { get { return FormOrDefault("TK"); } }
@@ -93,14 +93,14 @@ namespace Palladium.ViewModels.HelperClasses
         public string MSDefault { get { return DefaultForm("MS"); } }
         public string SPDefault { get { return DefaultForm("SP"); } }
         public bool SPShowTotalsOnDoc { get { return ShowTotalsOnDoc("SP"); } }
-        public string WarehouseEmailSP { get { Fetch(new[] { "WarehouseEmailSP" }); return Form("WarehouseEmailSP"); } }
+        public string WarehouseEmailSP { get { Fetch(new[] { "WarehouseEmailSP" }); return Form("WarehouseEmailSP"); } set { _forms["WarehouseEmailSP"] = value; } }
         public bool TKShowTotalsOnDocNew { get { return _showTotalsOnDocTK; } }
-        public string WarehouseEmailPS { get { return Form("WarehouseEmailPS"); } }
+        public string WarehouseEmailPS { get { return Form("WarehouseEmailPS"); } set { _forms["WarehouseEmailPS"] = value; } }
         // The CRM reports' layouts: this machine's, else the global one.
-        public string CRMOverDueTaskListing { get { Fetch(new[] { "CRMOverDueTaskListing" }); return Form("CRMOverDueTaskListing"); } }
-        public string CRMProductivityReport { get { Fetch(new[] { "CRMProductivityReport" }); return Form("CRMProductivityReport"); } }
-        public string CRMStatusGroupReport { get { Fetch(new[] { "CRMStatusGroupReport" }); return Form("CRMStatusGroupReport"); } }
-        public string WarehouseEmailMF { get { return Form("WarehouseEmailMF"); } }
+        public string CRMOverDueTaskListing { get { Fetch(new[] { "CRMOverDueTaskListing" }); return Form("CRMOverDueTaskListing"); } set { _forms["CRMOverDueTaskListing"] = value; } }
+        public string CRMProductivityReport { get { Fetch(new[] { "CRMProductivityReport" }); return Form("CRMProductivityReport"); } set { _forms["CRMProductivityReport"] = value; } }
+        public string CRMStatusGroupReport { get { Fetch(new[] { "CRMStatusGroupReport" }); return Form("CRMStatusGroupReport"); } set { _forms["CRMStatusGroupReport"] = value; } }
+        public string WarehouseEmailMF { get { return Form("WarehouseEmailMF"); } set { _forms["WarehouseEmailMF"] = value; } }
         // The sales documents' built-in layouts, used when no form is set for the document.
         public string INDefault { get { return SalesDefaultForm("Ent_Invoice"); } }
         public string INCopyDefault { get { return SalesDefaultForm("Ent_InvoiceCopy"); } }
@@ -108,37 +108,37 @@ namespace Palladium.ViewModels.HelperClasses
         public string SODefault { get { return SalesDefaultForm("Ent_SalesOrder"); } }
         public string QUDefault { get { return SalesDefaultForm("Ent_Quote"); } }
         public string CRDefault { get { return SalesDefaultForm("Ent_CreditRequest"); } }
-        public string PrinterDN { get { return Printer("DN"); } }
+        public string PrinterDN { get { return Printer("DN"); } set { _printers["DN"] = value; } }
         public string DADefault { get { return SalesDefaultForm("Ent_DeliveryAdvice"); } }
-        public string PrinterDA { get { Fetch(new[] { "DA" }); return Printer("DA"); } }
-        public string ReceivablesEmailDA { get { Fetch(new[] { "ReceivablesEmailDA" }); return Form("ReceivablesEmailDA"); } }
+        public string PrinterDA { get { Fetch(new[] { "DA" }); return Printer("DA"); } set { _printers["DA"] = value; } }
+        public string ReceivablesEmailDA { get { Fetch(new[] { "ReceivablesEmailDA" }); return Form("ReceivablesEmailDA"); } set { _forms["ReceivablesEmailDA"] = value; } }
 
         private static string SalesDefaultForm(string pLayout)
         {
             return System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Forms", pLayout + ".rdlx");
         }
 
-        public string PrinterTK { get { return Printer("TK"); } }
-        public string PrinterSH { get { return Printer("SH"); } }
-        public string PrinterMS { get { return Printer("MS"); } }
-        public string PrinterSHLBL { get { return Printer("SHLBL"); } }
-        public string PrinterMSLBL { get { return Printer("MSLBL"); } }
+        public string PrinterTK { get { return Printer("TK"); } set { _printers["TK"] = value; } }
+        public string PrinterSH { get { return Printer("SH"); } set { _printers["SH"] = value; } }
+        public string PrinterMS { get { return Printer("MS"); } set { _printers["MS"] = value; } }
+        public string PrinterSHLBL { get { return Printer("SHLBL"); } set { _printers["SHLBL"] = value; } }
+        public string PrinterMSLBL { get { return Printer("MSLBL"); } set { _printers["MSLBL"] = value; } }
 
-        public string PrinterPOS { get { return Printer("POS"); } }
-        public string PrinterPOSSO { get { return Printer("POSSO"); } }
-        public string PrinterPOSSQ { get { return Printer("POSSQ"); } }
-        public string PrinterPOSLB { get { return Printer("POSLB"); } }
-        public string PrinterPOSDE { get { return Printer("POSDE"); } }
-        public string PrinterPOSMR { get { return Printer("POSMR"); } }
-        public string PrinterPOSCD { get { return Printer("POSCD"); } }
-        public string PrinterPOSVP { get { return Printer("POSVP"); } }
-        public string PrinterPOSRC { get { return Printer("POSRC"); } }
-        public string PrinterPOSRCCopy { get { return Printer("POSRCCopy"); } }
+        public string PrinterPOS { get { return Printer("POS"); } set { _printers["POS"] = value; } }
+        public string PrinterPOSSO { get { return Printer("POSSO"); } set { _printers["POSSO"] = value; } }
+        public string PrinterPOSSQ { get { return Printer("POSSQ"); } set { _printers["POSSQ"] = value; } }
+        public string PrinterPOSLB { get { return Printer("POSLB"); } set { _printers["POSLB"] = value; } }
+        public string PrinterPOSDE { get { return Printer("POSDE"); } set { _printers["POSDE"] = value; } }
+        public string PrinterPOSMR { get { return Printer("POSMR"); } set { _printers["POSMR"] = value; } }
+        public string PrinterPOSCD { get { return Printer("POSCD"); } set { _printers["POSCD"] = value; } }
+        public string PrinterPOSVP { get { return Printer("POSVP"); } set { _printers["POSVP"] = value; } }
+        public string PrinterPOSRC { get { return Printer("POSRC"); } set { _printers["POSRC"] = value; } }
+        public string PrinterPOSRCCopy { get { return Printer("POSRCCopy"); } set { _printers["POSRCCopy"] = value; } }
 
         /// <summary>Reads every form, e-mail text and printer of the set.</summary>
         public async Task LoadData()
         {
-            Fetch(FormColumns.Keys);
+            Fetch(FormColumns.Keys.Union(PrinterColumns.Keys, StringComparer.OrdinalIgnoreCase).ToList());
         }
 
         /// <summary>
@@ -212,12 +212,17 @@ namespace Palladium.ViewModels.HelperClasses
                 foreach (string key in pKeys)
                 {
                     string column;
-                    if (!FormColumns.TryGetValue(key, out column))
-                        continue;
-                    string value = Value(localRow, column);
-                    _forms[key] = value.Length > 0 ? value : Value(globalRow, column);
+                    if (FormColumns.TryGetValue(key, out column))
+                    {
+                        string value = Value(localRow, column);
+                        _forms[key] = value.Length > 0 ? value : Value(globalRow, column);
+                        _fetchedForms[key] = _forms[key];
+                    }
                     if (PrinterColumns.TryGetValue(key, out column))
+                    {
                         _printers[key] = Value(printerRow, column);
+                        _fetchedPrinters[key] = _printers[key];
+                    }
                 }
             }
         }

@@ -72,6 +72,16 @@ namespace Palladium.DataAccess.Repository.ControlPanel
             }
         }
 
+        /// <summary>
+        /// The currency with its latest exchange rate and the rate's date.
+        /// </summary>
+        public async Task<CurrencyEntity> GetCurrencyDetailsByCur(string currency)
+        {
+            return SharedConstants.IsApiAvail
+                ? await ServiceManager<CurrencyEntity>.GetSingleResponseAsync("Currency/GetCurrencyDetailsByCur/" + currency)
+                : _currencyService.GetCurrencyDetailsByCur(currency);
+        }
+
         public async Task<string> AddCurrency(CurrencyEntity CurrencyEntity)
         {
             try

@@ -237,6 +237,16 @@ namespace Palladium.DataAccess.Repository.ControlPanel
         }
 
         /// <summary>
+        /// The tender type of that name, or null.
+        /// </summary>
+        public async Task<TenderTypesEntity> GetTenderTypeByNameAndType(string name, string type)
+        {
+            return SharedConstants.IsApiAvail
+                ? await ServiceManager<TenderTypesEntity>.GetSingleResponseAsync("TenderTypes/GetTenderTypeByNameAndType/" + name + "/" + type)
+                : _tenderTypesService.GetTenderTypeByNameAndType(name, type);
+        }
+
+        /// <summary>
         /// Returns the currency for the account. The local path passes the account number to the
         /// service.
         /// </summary>

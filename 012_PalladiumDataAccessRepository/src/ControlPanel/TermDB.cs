@@ -41,6 +41,26 @@ namespace Palladium.DataAccess.Repository.ControlPanel
         }
 
         /// <summary>
+        /// The COD term; the conditions (" Codterms=1") name the COD flag the lookup selects by.
+        /// </summary>
+        public async Task<TermEntity> GetTermsCOD(List<string> conditionList)
+        {
+            return SharedConstants.IsApiAvail
+                ? await ServiceManager<TermEntity>.GetSingleResponseAsync("Term/GetTermsCOD/" + string.Join(",", conditionList))
+                : _termService.GetCodTerms();
+        }
+
+        /// <summary>
+        /// The COD term.
+        /// </summary>
+        public async Task<TermEntity> GetCodTerms()
+        {
+            return SharedConstants.IsApiAvail
+                ? await ServiceManager<TermEntity>.GetSingleResponseAsync("Term/GetCodTerms")
+                : _termService.GetCodTerms();
+        }
+
+        /// <summary>
         /// Add Term.
         /// </summary>
         public async Task<string> AddTerm(TermEntity termEntity, bool IsARReciptsOnSalesOrder)

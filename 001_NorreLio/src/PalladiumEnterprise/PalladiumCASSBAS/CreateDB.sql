@@ -3519,12 +3519,12 @@ GO
 CREATE TABLE [dbo].[tblCustomerF] (
     [strCustName] nvarchar(255) NULL,
     [strFileName] nvarchar(255) NULL,
-    [imgFile] varbinary(max) NULL,
     [dteModified] datetime NULL,
-    [intType] int NULL,
-    [lngSize] bigint NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] bigint NULL,
     [strUserName] nvarchar(100) NULL,
-    [bitEnc] bit NULL DEFAULT 0
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 

@@ -68,10 +68,9 @@ namespace Palladium.Views.Inventory
         /// <summary>
         /// This method used for Comment focus
         /// </summary>
-        private bool InvRepackingViewModel_EventCommentFocus()
+        private void InvRepackingViewModel_EventCommentFocus()
         {
             comment.Focus();
-            return true;
         }
 
         /// <summary>

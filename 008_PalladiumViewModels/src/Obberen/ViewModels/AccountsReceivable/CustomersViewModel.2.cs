@@ -17,6 +17,7 @@ using System.Drawing.Imaging;
 using System.IO;
 using Palladium.Common.Shared;
 using Palladium.Common.Enums;
+using Palladium.CustomControls;
 using DevExpress.Xpf.Charts;
 
 namespace Palladium.ViewModels.AccountsReceivable
