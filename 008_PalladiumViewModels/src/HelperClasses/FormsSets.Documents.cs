@@ -1,4 +1,5 @@
 using Palladium.DataAccess.Repository;
+using Palladium.DataAccess.Repository.ControlPanel;
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
@@ -238,44 +239,19 @@ namespace Palladium.ViewModels.HelperClasses
         /// <summary>Removes this machine's forms, printers and document lists.</summary>
         public async Task DeleteCurrentLocalSet()
         {
-            ExecuteAll("DELETE FROM tblForms WHERE bitGlobal = 0 AND strMachine = @SQMachName",
-                "DELETE FROM tblFormsP WHERE strMachine = @SQMachName",
-                "DELETE FROM tblFormsDocs WHERE bitGlobal = 0 AND strMachine = @SQMachName",
-                "DELETE FROM tblFormsLabelDocs WHERE bitGlobal = 0 AND strMachine = @SQMachName");
+            await new FormsSetsDB().DeleteCurrentLocalSet();
         }
 
         /// <summary>Removes every machine's sets; the global ones stay.</summary>
         public async Task DeleteAllLocalSets()
         {
-            ExecuteAll("DELETE FROM tblForms WHERE bitGlobal = 0",
-                "DELETE FROM tblFormsP",
-                "DELETE FROM tblFormsDocs WHERE bitGlobal = 0",
-                "DELETE FROM tblFormsLabelDocs WHERE bitGlobal = 0");
+            await new FormsSetsDB().DeleteAllLocalSet();
         }
 
         /// <summary>Removes every set, global and local, and the customers' own document forms.</summary>
         public async Task DeleteAllSets()
         {
-            ExecuteAll("DELETE FROM tblForms",
-                "DELETE FROM tblFormsP",
-                "DELETE FROM tblFormsDocs",
-                "DELETE FROM tblFormsLabelDocs",
-                "UPDATE tblCustomers SET strINVFormDocName = NULL, strORDFormDocName = NULL WHERE ISNULL(strINVFormDocName,'') <> '' OR ISNULL(strORDFormDocName,'') <> ''");
-        }
-
-        private void ExecuteAll(params string[] pSqls)
-        {
-            string connectionString = string.IsNullOrEmpty(_connectionString) ? new BaseViewModelDB().GetConnectionString() : _connectionString;
-            using (SqlConnection connection = new SqlConnection(connectionString))
-            {
-                connection.Open();
-                using (SqlTransaction transaction = connection.BeginTransaction())
-                {
-                    foreach (string sql in pSqls)
-                        Execute(connection, transaction, sql, null);
-                    transaction.Commit();
-                }
-            }
+            await new FormsSetsDB().DeleteAllSet();
         }
 
         private static void InsertRow(SqlConnection pConnection, SqlTransaction pTransaction, string pTable, Dictionary<string, object> pRow)
