@@ -86,6 +86,7 @@ Public Module mEnums
         LabourItem = 4
         TimeSheet = 4
         ItemNonStock = 4
+        EnNonStock = 4
         Supplies = 4
         rEnumMaintenanceItem = 4
         Journal = 5
@@ -230,6 +231,11 @@ Public Module mEnums
         OperatingExpense = 5
         CostOfSales = 5
         PL_AccountType_Expense = 5
+        EnAsset = 1
+        EnLiability = 2
+        EnEquity = 3
+        EnIncome = 4
+        EnExpense = 5
     End Enum
 
     Public Enum PL_DelMethod

@@ -7,7 +7,7 @@
 Public Class clTaxDetailLine
 
     Private ReadOnly oLine As clTaxLine
-    Private ReadOnly eDefinitionStatus As modTxFunctions.PL_TaxStatus
+    Private eDefinitionStatus As modTxFunctions.PL_TaxStatus
     Private decManualTax As Decimal?
 
     Friend Sub New(ByVal Line As clTaxLine, ByVal Definition As clTaxDefinition)
@@ -28,13 +28,16 @@ Public Class clTaxDetailLine
     ''' <summary>The customer or vendor is exempt from this tax.</summary>
     Public Property SourceIsExempt As Boolean
 
-    ''' <summary>Non taxable when the code says so, exempt when the item or the source is exempt, else taxable.</summary>
-    Public ReadOnly Property Status As modTxFunctions.PL_TaxStatus
+    ''' <summary>Non taxable when the code says so, exempt when the item or the source is exempt, else taxable; a status set on the line stands instead of the code's.</summary>
+    Public Property Status As modTxFunctions.PL_TaxStatus
         Get
             If eDefinitionStatus <> modTxFunctions.PL_TaxStatus.Taxable Then Return eDefinitionStatus
             If ItemIsExempt OrElse SourceIsExempt Then Return modTxFunctions.PL_TaxStatus.Exempt
             Return modTxFunctions.PL_TaxStatus.Taxable
         End Get
+        Set(value As modTxFunctions.PL_TaxStatus)
+            eDefinitionStatus = value
+        End Set
     End Property
 
     ''' <summary>A tax amount entered by hand; it replaces the worked-out amount until the tax code is set again.</summary>

@@ -92,9 +92,10 @@ namespace Palladium.BusinessService
 
         private const string RevisionWhere = " WHERE strInvDocID = @SQDocNumber and intModule = @SQModule and intRevisionNumber = @SQRevisionNumber";
 
+        /// <summary>The revision's header; module -1 finds it whatever its document type.</summary>
         public IEnumerable<OrderDocDAEntity> GetInvoiceDocREV(string docNumber, int module, int revisionNumber)
         {
-            return Query<OrderDocDAEntity>("SELECT * FROM tblInvoiceDocREV" + RevisionWhere, new { SQDocNumber = docNumber, SQModule = module, SQRevisionNumber = revisionNumber });
+            return Query<OrderDocDAEntity>("SELECT * FROM tblInvoiceDocREV" + RevisionWhere.Replace("intModule = @SQModule", "(@SQModule = -1 OR intModule = @SQModule)"), new { SQDocNumber = docNumber, SQModule = module, SQRevisionNumber = revisionNumber });
         }
 
         public IEnumerable<InvoiceDocREVEntity> GetInvoiceDocREVSales(string docNumber, int module, int revisionNumber)

@@ -147,10 +147,17 @@ namespace Palladium.BusinessService
             return Query<DepartmentEntity>("SELECT intDept, CAST(intDept AS nvarchar(20)) + ' - ' + strDesc AS DisplayName, strDesc AS Description, ISNULL(bitInactive, 0) AS bitInactive FROM tblDepartments ORDER BY intDept");
         }
 
-        /// <summary>The optional field labels of the module (1 sales documents, else receivables).</summary>
+        /// <summary>
+        /// The optional field labels of the module as Doc1.. and their required flags as Rec1..: 0 sales
+        /// documents (strRecDoc/bitRecDoc), 2 vendors (strPay/bitPay), 3 and 4 customers (strRec/bitRec);
+        /// any other the six inventory labels (strInv).
+        /// </summary>
         public OptionFieldsEntity GetOptionFields(int moduleType)
         {
-            return Single<OptionFieldsEntity>("SELECT * FROM tblOptFields");
+            string label = moduleType == 0 ? "RecDoc" : moduleType == 2 ? "Pay" : moduleType == 3 || moduleType == 4 ? "Rec" : null;
+            int count = moduleType == 0 ? 14 : moduleType == 2 ? 12 : 18;
+            if (label == null) return Single<OptionFieldsEntity>("SELECT strInv1, strInv2, strInv3, strInv4, strInv5, strInv6 FROM tblOptFields");
+            return Single<OptionFieldsEntity>("SELECT " + string.Join(", ", Enumerable.Range(1, count).Select(i => $"str{label}{i} AS Doc{i}, ISNULL(bit{label}{i}, 0) AS Rec{i}")) + " FROM tblOptFields");
         }
 
         /// <summary>The locations a user may sell from, with how many users each is secured to.</summary>

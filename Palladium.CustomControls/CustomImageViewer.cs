@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Collections.ObjectModel;
 using System.IO;
 using System.Windows;
 using System.Windows.Controls;
@@ -22,12 +23,13 @@ namespace Palladium.CustomControls
 
         private readonly Image _image = new Image { Stretch = System.Windows.Media.Stretch.Uniform };
         private readonly CheckBox _defaultImage = new CheckBox { Content = "Default image" };
+        private readonly StackPanel _buttons = new StackPanel { Orientation = Orientation.Horizontal };
         private int _current;
 
         public CustomImageViewer()
         {
-            MultipleImageValue = new List<ImageDataEntity>();
-            var buttons = new StackPanel { Orientation = Orientation.Horizontal };
+            MultipleImageValue = new ObservableCollection<ImageDataEntity>();
+            var buttons = _buttons;
             buttons.Children.Add(Button("<", (s, e) => Show(_current - 1)));
             buttons.Children.Add(Button(">", (s, e) => Show(_current + 1)));
             buttons.Children.Add(Button("Add", (s, e) => AddImage()));
@@ -42,7 +44,7 @@ namespace Palladium.CustomControls
             Content = panel;
         }
 
-        public List<ImageDataEntity> MultipleImageValue { get; set; }
+        public ObservableCollection<ImageDataEntity> MultipleImageValue { get; set; }
 
         public bool IsMultipleImageAllow { get; set; } = true;
 
@@ -52,9 +54,24 @@ namespace Palladium.CustomControls
             set => _defaultImage.Visibility = value ? Visibility.Visible : Visibility.Collapsed;
         }
 
+        /// <summary>Whether the user may browse, add and remove images (off while the record is read-only).</summary>
+        public bool IsEnabledIamgeControlPanel
+        {
+            get => _buttons.IsEnabled;
+            set { _buttons.IsEnabled = value; _defaultImage.IsEnabled = value; }
+        }
+
         public void SetImages()
         {
             Show(0);
+        }
+
+        /// <summary>Empties the picture shown, for a form cleared for a new record.</summary>
+        public void ClearControl()
+        {
+            _current = 0;
+            _image.Source = null;
+            _defaultImage.IsChecked = false;
         }
 
         private static Button Button(string text, RoutedEventHandler click)

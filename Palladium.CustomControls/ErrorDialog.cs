@@ -74,7 +74,14 @@ namespace Palladium.CustomControls
             Show(title, message, resolve, Details(ex), messageType, false);
         }
 
-        public static void ShowDialog(Exception ex, string title, string message, string resolve, bool isPOS)
+        /// <summary>As above; isPOS keeps the window above the full-screen POS screens.</summary>
+        public static void ShowDialog(Exception ex, string title, string message, string resolve, MessageType messageType, bool isPOS)
+        {
+            LogError(ex);
+            Show(title, message, resolve, Details(ex), messageType, isPOS);
+        }
+
+        public static void ShowDialog(Exception ex, string title, string message, string resolve, bool isPOS = false)
         {
             LogError(ex);
             Show(title, message, resolve, Details(ex), MessageType.Error, isPOS);

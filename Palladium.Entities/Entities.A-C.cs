@@ -119,8 +119,8 @@ namespace Palladium.Entities
 
     public partial class AccountImportExportEntity : BaseEntity
     {
-        private int _accType;
-        public int AccType { get => _accType; set => Set(ref _accType, value); }
+        private string _accType;
+        public string AccType { get => _accType; set => Set(ref _accType, value); }
         private int _accClass;
         public int AccClass { get => _accClass; set => Set(ref _accClass, value); }
         private string _gLNumber;
@@ -637,10 +637,10 @@ namespace Palladium.Entities
     {
         private string _assetCode;
         public string AssetCode { get => _assetCode; set => Set(ref _assetCode, value); }
-        private string _imgData;
-        public string imgData { get => _imgData; set => Set(ref _imgData, value); }
-        private long _defaultImage;
-        public long DefaultImage { get => _defaultImage; set => Set(ref _defaultImage, value); }
+        private byte[] _imgData;
+        public byte[] imgData { get => _imgData; set => Set(ref _imgData, value); }
+        private bool _defaultImage;
+        public bool DefaultImage { get => _defaultImage; set => Set(ref _defaultImage, value); }
         private int _image_ID;
         public int Image_ID { get => _image_ID; set => Set(ref _image_ID, value); }
     }
@@ -1663,8 +1663,8 @@ namespace Palladium.Entities
         public int PayPeriod2 { get => _payPeriod2; set => Set(ref _payPeriod2, value); }
         private bool _eRDatabaseUpdate;
         public bool ERDatabaseUpdate { get => _eRDatabaseUpdate; set => Set(ref _eRDatabaseUpdate, value); }
-        private bool _isCapexBudgetForDept;
-        public bool IsCapexBudgetForDept { get => _isCapexBudgetForDept; set => Set(ref _isCapexBudgetForDept, value); }
+        private int _isCapexBudgetForDept;
+        public int IsCapexBudgetForDept { get => _isCapexBudgetForDept; set => Set(ref _isCapexBudgetForDept, value); }
         private bool _isManPromtekRead;
         public bool IsManPromtekRead { get => _isManPromtekRead; set => Set(ref _isManPromtekRead, value); }
         private string _compCode;
@@ -1693,6 +1693,8 @@ namespace Palladium.Entities
         public bool APToMDaP { get => _aPToMDaP; set => Set(ref _aPToMDaP, value); }
         private int _wHShipmentsFromSO;
         public int WHShipmentsFromSO { get => _wHShipmentsFromSO; set => Set(ref _wHShipmentsFromSO, value); }
+        private bool _invAdjustWHTransferCost;
+        public bool InvAdjustWHTransferCost { get => _invAdjustWHTransferCost; set => Set(ref _invAdjustWHTransferCost, value); }
         private bool _requireApprovalCustomerCreation;
         public bool RequireApprovalCustomerCreation { get => _requireApprovalCustomerCreation; set => Set(ref _requireApprovalCustomerCreation, value); }
         private bool _invLotsOverUnder;
@@ -1729,8 +1731,8 @@ namespace Palladium.Entities
         public int APAuthReq { get => _aPAuthReq; set => Set(ref _aPAuthReq, value); }
         private int _pOSAuthReq;
         public int POSAuthReq { get => _pOSAuthReq; set => Set(ref _pOSAuthReq, value); }
-        private string _pROApprovalsPR;
-        public string PROApprovalsPR { get => _pROApprovalsPR; set => Set(ref _pROApprovalsPR, value); }
+        private bool _pROApprovalsPR;
+        public bool PROApprovalsPR { get => _pROApprovalsPR; set => Set(ref _pROApprovalsPR, value); }
         private bool _warnPurchOver;
         public bool WarnPurchOver { get => _warnPurchOver; set => Set(ref _warnPurchOver, value); }
         private bool _sMSAuto;
@@ -1763,18 +1765,18 @@ namespace Palladium.Entities
         public int ReportTimeoutVPN { get => _reportTimeoutVPN; set => Set(ref _reportTimeoutVPN, value); }
         private int _reportTimeout;
         public int ReportTimeout { get => _reportTimeout; set => Set(ref _reportTimeout, value); }
-        private decimal _manStandardCost;
-        public decimal ManStandardCost { get => _manStandardCost; set => Set(ref _manStandardCost, value); }
-        private string _invserseDisableAirtime;
-        public string InvserseDisableAirtime { get => _invserseDisableAirtime; set => Set(ref _invserseDisableAirtime, value); }
+        private bool _manStandardCost;
+        public bool ManStandardCost { get => _manStandardCost; set => Set(ref _manStandardCost, value); }
+        private bool _invserseDisableAirtime;
+        public bool InvserseDisableAirtime { get => _invserseDisableAirtime; set => Set(ref _invserseDisableAirtime, value); }
         private bool _isCreditNoteApprovalsActivated;
         public bool IsCreditNoteApprovalsActivated { get => _isCreditNoteApprovalsActivated; set => Set(ref _isCreditNoteApprovalsActivated, value); }
         private bool _isZeroWorkshopItemInvoiced;
         public bool IsZeroWorkshopItemInvoiced { get => _isZeroWorkshopItemInvoiced; set => Set(ref _isZeroWorkshopItemInvoiced, value); }
         private bool _isGeneralLedgerJournalApprovalsActivated;
         public bool IsGeneralLedgerJournalApprovalsActivated { get => _isGeneralLedgerJournalApprovalsActivated; set => Set(ref _isGeneralLedgerJournalApprovalsActivated, value); }
-        private string _wHOverPicking;
-        public string WHOverPicking { get => _wHOverPicking; set => Set(ref _wHOverPicking, value); }
+        private int _wHOverPicking;
+        public int WHOverPicking { get => _wHOverPicking; set => Set(ref _wHOverPicking, value); }
         private int _payPeriod1;
         public int PayPeriod1 { get => _payPeriod1; set => Set(ref _payPeriod1, value); }
         private int _payPeriod3;
@@ -1783,8 +1785,8 @@ namespace Palladium.Entities
         public string CapexBudget { get => _capexBudget; set => Set(ref _capexBudget, value); }
         private string _capexDeptBudget;
         public string CapexDeptBudget { get => _capexDeptBudget; set => Set(ref _capexDeptBudget, value); }
-        private string _dAAccrualProcessing;
-        public string DAAccrualProcessing { get => _dAAccrualProcessing; set => Set(ref _dAAccrualProcessing, value); }
+        private int _dAAccrualProcessing;
+        public int DAAccrualProcessing { get => _dAAccrualProcessing; set => Set(ref _dAAccrualProcessing, value); }
         private int _aRConfirmDelDtOnSaleDoc;
         public int ARConfirmDelDtOnSaleDoc { get => _aRConfirmDelDtOnSaleDoc; set => Set(ref _aRConfirmDelDtOnSaleDoc, value); }
         private bool _isPODRequired;
@@ -1803,8 +1805,8 @@ namespace Palladium.Entities
         public bool ARShowPricesDAProcess { get => _aRShowPricesDAProcess; set => Set(ref _aRShowPricesDAProcess, value); }
         private bool _aRShowPricesDAPrint;
         public bool ARShowPricesDAPrint { get => _aRShowPricesDAPrint; set => Set(ref _aRShowPricesDAPrint, value); }
-        private string _confirmDeliveryDateOnSaleDocumentRequired;
-        public string ConfirmDeliveryDateOnSaleDocumentRequired { get => _confirmDeliveryDateOnSaleDocumentRequired; set => Set(ref _confirmDeliveryDateOnSaleDocumentRequired, value); }
+        private int _confirmDeliveryDateOnSaleDocumentRequired;
+        public int ConfirmDeliveryDateOnSaleDocumentRequired { get => _confirmDeliveryDateOnSaleDocumentRequired; set => Set(ref _confirmDeliveryDateOnSaleDocumentRequired, value); }
         private bool _noPreview;
         public bool NoPreview { get => _noPreview; set => Set(ref _noPreview, value); }
     }
@@ -1831,10 +1833,10 @@ namespace Palladium.Entities
         public bool PostalMandatory { get => _postalMandatory; set => Set(ref _postalMandatory, value); }
         private bool _businessNoMandatory;
         public bool BusinessNoMandatory { get => _businessNoMandatory; set => Set(ref _businessNoMandatory, value); }
-        private bool _customers;
-        public bool Customers { get => _customers; set => Set(ref _customers, value); }
-        private bool _vendors;
-        public bool Vendors { get => _vendors; set => Set(ref _vendors, value); }
+        private string _customers;
+        public string Customers { get => _customers; set => Set(ref _customers, value); }
+        private string _vendors;
+        public string Vendors { get => _vendors; set => Set(ref _vendors, value); }
         private string _stateProv;
         public string StateProv { get => _stateProv; set => Set(ref _stateProv, value); }
         private string _cityProv;
@@ -1853,8 +1855,8 @@ namespace Palladium.Entities
         public string Contact2 { get => _contact2; set => Set(ref _contact2, value); }
         private string _buyoutCostEdit;
         public string BuyoutCostEdit { get => _buyoutCostEdit; set => Set(ref _buyoutCostEdit, value); }
-        private decimal _unitCost;
-        public decimal UnitCost { get => _unitCost; set => Set(ref _unitCost, value); }
+        private string _unitCost;
+        public string UnitCost { get => _unitCost; set => Set(ref _unitCost, value); }
         private string _vendInv;
         public string VendInv { get => _vendInv; set => Set(ref _vendInv, value); }
         private string _voucher;
@@ -2435,8 +2437,8 @@ namespace Palladium.Entities
         public bool IsErrorRetry { get => _isErrorRetry; set => Set(ref _isErrorRetry, value); }
         private int _attempts;
         public int Attempts { get => _attempts; set => Set(ref _attempts, value); }
-        private string _interval;
-        public string Interval { get => _interval; set => Set(ref _interval, value); }
+        private TimeSpan _interval;
+        public TimeSpan Interval { get => _interval; set => Set(ref _interval, value); }
         private decimal _exRate;
         public decimal ExRate { get => _exRate; set => Set(ref _exRate, value); }
         private DateTime _exTime;
@@ -2605,8 +2607,8 @@ namespace Palladium.Entities
         public string CustCurrencyCode { get => _custCurrencyCode; set => Set(ref _custCurrencyCode, value); }
         private bool _isForeign;
         public bool IsForeign { get => _isForeign; set => Set(ref _isForeign, value); }
-        private int _listInvBinExtRowId;
-        public int ListInvBinExtRowId { get => _listInvBinExtRowId; set => Set(ref _listInvBinExtRowId, value); }
+        private List<InvExtBinEntity> _listInvBinExtRowId;
+        public List<InvExtBinEntity> ListInvBinExtRowId { get => _listInvBinExtRowId; set => Set(ref _listInvBinExtRowId, value); }
     }
 
     public partial class CustomerAddLinkedEntity : BaseEntity
@@ -2679,16 +2681,16 @@ namespace Palladium.Entities
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private bool _isHP;
         public bool IsHP { get => _isHP; set => Set(ref _isHP, value); }
-        private decimal _iSDefFinChrge;
-        public decimal ISDefFinChrge { get => _iSDefFinChrge; set => Set(ref _iSDefFinChrge, value); }
-        private decimal _iSDefIns;
-        public decimal ISDefIns { get => _iSDefIns; set => Set(ref _iSDefIns, value); }
-        private decimal _iSDefDep;
-        public decimal ISDefDep { get => _iSDefDep; set => Set(ref _iSDefDep, value); }
+        private decimal? _iSDefFinChrge;
+        public decimal? ISDefFinChrge { get => _iSDefFinChrge; set => Set(ref _iSDefFinChrge, value); }
+        private decimal? _iSDefIns;
+        public decimal? ISDefIns { get => _iSDefIns; set => Set(ref _iSDefIns, value); }
+        private decimal? _iSDefDep;
+        public decimal? ISDefDep { get => _iSDefDep; set => Set(ref _iSDefDep, value); }
         private string _installSaleFC;
         public string InstallSaleFC { get => _installSaleFC; set => Set(ref _installSaleFC, value); }
-        private decimal _installSaleTaxCode;
-        public decimal InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
+        private string _installSaleTaxCode;
+        public string InstallSaleTaxCode { get => _installSaleTaxCode; set => Set(ref _installSaleTaxCode, value); }
         private decimal? _arrPenalty;
         public decimal? ArrPenalty { get => _arrPenalty; set => Set(ref _arrPenalty, value); }
         private string _oldName;
@@ -3305,8 +3307,8 @@ namespace Palladium.Entities
 
     public partial class CustomerPayEntity : BaseEntity
     {
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int? _dept;
         public int? Dept { get => _dept; set => Set(ref _dept, value); }
         private string _bankAcct;
@@ -3353,8 +3355,8 @@ namespace Palladium.Entities
         public decimal WHAmtF { get => _wHAmtF; set => Set(ref _wHAmtF, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private DateTime? _systemDate;
-        public DateTime? SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
+        private DateTime _systemDate;
+        public DateTime SystemDate { get => _systemDate; set => Set(ref _systemDate, value); }
         private bool _isPrinted;
         public bool IsPrinted { get => _isPrinted; set => Set(ref _isPrinted, value); }
     }

@@ -37,8 +37,8 @@ namespace Palladium.Entities
         public string TempGuid { get => _tempGuid; set => Set(ref _tempGuid, value); }
         private string _pODGuid;
         public string PODGuid { get => _pODGuid; set => Set(ref _pODGuid, value); }
-        private string _exceptionData;
-        public string ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
+        private Exception _exceptionData;
+        public Exception ExceptionData { get => _exceptionData; set => Set(ref _exceptionData, value); }
         private DateTime _adjJournalDate;
         public DateTime AdjJournalDate { get => _adjJournalDate; set => Set(ref _adjJournalDate, value); }
         private string _docNumber;
@@ -55,10 +55,10 @@ namespace Palladium.Entities
         public long JourID { get => _jourID; set => Set(ref _jourID, value); }
         private bool _pL_NonIntegratedStock;
         public bool PL_NonIntegratedStock { get => _pL_NonIntegratedStock; set => Set(ref _pL_NonIntegratedStock, value); }
-        private string _serialNumberAdjusts;
-        public string SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
-        private int _adjJournalID;
-        public int AdjJournalID { get => _adjJournalID; set => Set(ref _adjJournalID, value); }
+        private List<SerialNumberAdjustEntity> _serialNumberAdjusts;
+        public List<SerialNumberAdjustEntity> SerialNumberAdjusts { get => _serialNumberAdjusts; set => Set(ref _serialNumberAdjusts, value); }
+        private long _adjJournalID;
+        public long AdjJournalID { get => _adjJournalID; set => Set(ref _adjJournalID, value); }
         private DateTime _docDate;
         public DateTime DocDate { get => _docDate; set => Set(ref _docDate, value); }
         private ObservableCollection<OrderDocDADTEntity> _orderDocDADTData;
@@ -171,20 +171,20 @@ namespace Palladium.Entities
         public List<LineDimensionProfileEntity> DimensionsList { get => _dimensionsList; set => Set(ref _dimensionsList, value); }
         private bool _cancellBackOrder;
         public bool CancellBackOrder { get => _cancellBackOrder; set => Set(ref _cancellBackOrder, value); }
-        private int _partialBackorders;
-        public int PartialBackorders { get => _partialBackorders; set => Set(ref _partialBackorders, value); }
+        private NorreLio.Palladium.Common.Settings.mEnums.PL_ARPartialBackorders _partialBackorders;
+        public NorreLio.Palladium.Common.Settings.mEnums.PL_ARPartialBackorders PartialBackorders { get => _partialBackorders; set => Set(ref _partialBackorders, value); }
         private int _module;
         public int Module { get => _module; set => Set(ref _module, value); }
-        private decimal _optionalFieldsValue;
-        public decimal OptionalFieldsValue { get => _optionalFieldsValue; set => Set(ref _optionalFieldsValue, value); }
-        private int _listInvBinExtRowId;
-        public int ListInvBinExtRowId { get => _listInvBinExtRowId; set => Set(ref _listInvBinExtRowId, value); }
+        private List<AutoCompleteEntity> _optionalFieldsValue;
+        public List<AutoCompleteEntity> OptionalFieldsValue { get => _optionalFieldsValue; set => Set(ref _optionalFieldsValue, value); }
+        private List<InvExtBinEntity> _listInvBinExtRowId;
+        public List<InvExtBinEntity> ListInvBinExtRowId { get => _listInvBinExtRowId; set => Set(ref _listInvBinExtRowId, value); }
         private List<AuthorizeTrackingEntity> _authorizeTrackingList;
         public List<AuthorizeTrackingEntity> AuthorizeTrackingList { get => _authorizeTrackingList; set => Set(ref _authorizeTrackingList, value); }
         private int _documentDepartment;
         public int DocumentDepartment { get => _documentDepartment; set => Set(ref _documentDepartment, value); }
-        private string _gLHelper;
-        public string GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
+        private GLEntryHelperEntity _gLHelper;
+        public GLEntryHelperEntity GLHelper { get => _gLHelper; set => Set(ref _gLHelper, value); }
     }
 
     public partial class DBHistEntity : BaseEntity
@@ -319,8 +319,8 @@ namespace Palladium.Entities
         public decimal To { get => _to; set => Set(ref _to, value); }
         private decimal _amount;
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
-        private string _delMethodRateService;
-        public string DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
+        private int _delMethodRateService;
+        public int DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
         private string _deliveryMethodRateBilling;
         public string DeliveryMethodRateBilling { get => _deliveryMethodRateBilling; set => Set(ref _deliveryMethodRateBilling, value); }
     }
@@ -345,8 +345,8 @@ namespace Palladium.Entities
         public string BillingMethodsDescription { get => _billingMethodsDescription; set => Set(ref _billingMethodsDescription, value); }
         private string _delMethodCode;
         public string DelMethodCode { get => _delMethodCode; set => Set(ref _delMethodCode, value); }
-        private string _delMethodRateService;
-        public string DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
+        private int _delMethodRateService;
+        public int DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
     }
 
     public partial class DeliveryMethodsEntity : BaseEntity
@@ -780,12 +780,12 @@ namespace Palladium.Entities
         public string AbsolutePath { get => _absolutePath; set => Set(ref _absolutePath, value); }
         private bool _isDirectory;
         public bool IsDirectory { get => _isDirectory; set => Set(ref _isDirectory, value); }
-        private string _baseUri;
-        public string BaseUri { get => _baseUri; set => Set(ref _baseUri, value); }
+        private Uri _baseUri;
+        public Uri BaseUri { get => _baseUri; set => Set(ref _baseUri, value); }
         private DateTime _dateCreated;
         public DateTime DateCreated { get => _dateCreated; set => Set(ref _dateCreated, value); }
-        private string _items;
-        public string Items { get => _items; set => Set(ref _items, value); }
+        private ObservableCollection<DirectoryItemEntity> _items;
+        public ObservableCollection<DirectoryItemEntity> Items { get => _items; set => Set(ref _items, value); }
     }
 
     public partial class DisplayClientInfoBrowserAREntity : BaseEntity
@@ -808,14 +808,14 @@ namespace Palladium.Entities
         public bool IsRowSelected { get => _isRowSelected; set => Set(ref _isRowSelected, value); }
         private string _custName;
         public string CustName { get => _custName; set => Set(ref _custName, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _totalDue;
         public decimal TotalDue { get => _totalDue; set => Set(ref _totalDue, value); }
         private int _current;
@@ -858,8 +858,8 @@ namespace Palladium.Entities
         public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
-        private string _delMethodRateService;
-        public string DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
+        private int _delMethodRateService;
+        public int DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
         private string _deliveryMethodRateBilling;
         public string DeliveryMethodRateBilling { get => _deliveryMethodRateBilling; set => Set(ref _deliveryMethodRateBilling, value); }
     }
@@ -1162,8 +1162,8 @@ namespace Palladium.Entities
         public DateTime? Modified { get => _modified; set => Set(ref _modified, value); }
         private string _stringFileSize;
         public string StringFileSize { get => _stringFileSize; set => Set(ref _stringFileSize, value); }
-        private string _status;
-        public string Status { get => _status; set => Set(ref _status, value); }
+        private int _status;
+        public int Status { get => _status; set => Set(ref _status, value); }
         private string _vendName;
         public string VendName { get => _vendName; set => Set(ref _vendName, value); }
         private long _size;
@@ -1618,10 +1618,10 @@ namespace Palladium.Entities
 
     public partial class HPContractAmountEntity : BaseEntity
     {
-        private string _payments;
-        public string Payments { get => _payments; set => Set(ref _payments, value); }
-        private string _penaltyArrears;
-        public string PenaltyArrears { get => _penaltyArrears; set => Set(ref _penaltyArrears, value); }
+        private decimal? _payments;
+        public decimal? Payments { get => _payments; set => Set(ref _payments, value); }
+        private decimal _penaltyArrears;
+        public decimal PenaltyArrears { get => _penaltyArrears; set => Set(ref _penaltyArrears, value); }
     }
 
     public partial class HPEnquiryEntity : BaseEntity

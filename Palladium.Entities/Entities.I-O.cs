@@ -108,16 +108,16 @@ namespace Palladium.Entities
         public int GLType { get => _gLType; set => Set(ref _gLType, value); }
         private DateTime? _startDate;
         public DateTime? StartDate { get => _startDate; set => Set(ref _startDate, value); }
-        private DateTime _lastDate;
-        public DateTime LastDate { get => _lastDate; set => Set(ref _lastDate, value); }
+        private DateTime? _lastDate;
+        public DateTime? LastDate { get => _lastDate; set => Set(ref _lastDate, value); }
         private string _aPControlAcc;
         public string APControlAcc { get => _aPControlAcc; set => Set(ref _aPControlAcc, value); }
         private string _aRControlAcc;
         public string ARControlAcc { get => _aRControlAcc; set => Set(ref _aRControlAcc, value); }
         private string _userName;
         public string UserName { get => _userName; set => Set(ref _userName, value); }
-        private string _utilityAccountEntitiesParam;
-        public string UtilityAccountEntitiesParam { get => _utilityAccountEntitiesParam; set => Set(ref _utilityAccountEntitiesParam, value); }
+        private ObservableCollection<UtilityAccountEntity> _utilityAccountEntitiesParam;
+        public ObservableCollection<UtilityAccountEntity> UtilityAccountEntitiesParam { get => _utilityAccountEntitiesParam; set => Set(ref _utilityAccountEntitiesParam, value); }
         private string _pLHomeCurrencyCode;
         public string PLHomeCurrencyCode { get => _pLHomeCurrencyCode; set => Set(ref _pLHomeCurrencyCode, value); }
     }
@@ -346,14 +346,14 @@ namespace Palladium.Entities
         public bool PickingBin { get => _pickingBin; set => Set(ref _pickingBin, value); }
         private int _actualBinID;
         public int ActualBinID { get => _actualBinID; set => Set(ref _actualBinID, value); }
-        private string _binID;
-        public string BinID { get => _binID; set => Set(ref _binID, value); }
+        private long _binID;
+        public long BinID { get => _binID; set => Set(ref _binID, value); }
         private long _id;
         public long Id { get => _id; set => Set(ref _id, value); }
         private decimal _binQty;
         public decimal BinQty { get => _binQty; set => Set(ref _binQty, value); }
-        private string _qtyAssigned;
-        public string QtyAssigned { get => _qtyAssigned; set => Set(ref _qtyAssigned, value); }
+        private decimal _qtyAssigned;
+        public decimal QtyAssigned { get => _qtyAssigned; set => Set(ref _qtyAssigned, value); }
         private int _rowId;
         public int RowId { get => _rowId; set => Set(ref _rowId, value); }
         private string _location;
@@ -458,6 +458,8 @@ namespace Palladium.Entities
         public string VoucherCode { get => _voucherCode; set => Set(ref _voucherCode, value); }
         private bool _autoBuild;
         public bool AutoBuild { get => _autoBuild; set => Set(ref _autoBuild, value); }
+        private bool _isAllowAdjustKitCompOnDoc;
+        public bool IsAllowAdjustKitCompOnDoc { get => _isAllowAdjustKitCompOnDoc; set => Set(ref _isAllowAdjustKitCompOnDoc, value); }
         private string _itemNumber;
         public string ItemNumber { get => _itemNumber; set => Set(ref _itemNumber, value); }
         private string _kenyaItemClassificationCode;
@@ -624,8 +626,8 @@ namespace Palladium.Entities
         public decimal BinQtyFromRequision { get => _binQtyFromRequision; set => Set(ref _binQtyFromRequision, value); }
         private decimal _onHand;
         public decimal OnHand { get => _onHand; set => Set(ref _onHand, value); }
-        private ObservableCollection<InvExtBinEntity> _invExtBinEntityList;
-        public ObservableCollection<InvExtBinEntity> InvExtBinEntityList { get => _invExtBinEntityList; set => Set(ref _invExtBinEntityList, value); }
+        private List<InvExtBinEntity> _invExtBinEntityList;
+        public List<InvExtBinEntity> InvExtBinEntityList { get => _invExtBinEntityList; set => Set(ref _invExtBinEntityList, value); }
         private int _noOfBinCode;
         public int NoOfBinCode { get => _noOfBinCode; set => Set(ref _noOfBinCode, value); }
         private decimal _alloc;
@@ -636,8 +638,8 @@ namespace Palladium.Entities
         public bool IsAllowEditing { get => _isAllowEditing; set => Set(ref _isAllowEditing, value); }
         private int _parentId;
         public int ParentId { get => _parentId; set => Set(ref _parentId, value); }
-        private ObservableCollection<InvExtBinEntity> _invExtBinEntityList1;
-        public ObservableCollection<InvExtBinEntity> InvExtBinEntityList1 { get => _invExtBinEntityList1; set => Set(ref _invExtBinEntityList1, value); }
+        private List<InvExtBinEntity> _invExtBinEntityList1;
+        public List<InvExtBinEntity> InvExtBinEntityList1 { get => _invExtBinEntityList1; set => Set(ref _invExtBinEntityList1, value); }
         private bool _pickingBin;
         public bool PickingBin { get => _pickingBin; set => Set(ref _pickingBin, value); }
     }
@@ -672,8 +674,8 @@ namespace Palladium.Entities
     {
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _imgData;
-        public string imgData { get => _imgData; set => Set(ref _imgData, value); }
+        private byte[] _imgData;
+        public byte[] imgData { get => _imgData; set => Set(ref _imgData, value); }
     }
 
     public partial class InvInfoCustomEntity : BaseEntity
@@ -1203,10 +1205,14 @@ namespace Palladium.Entities
 
     public partial class InvSummaryEntity : BaseEntity
     {
-        private long? _accBal;
-        public long? AccBal { get => _accBal; set => Set(ref _accBal, value); }
-        private long? _invBal;
-        public long? InvBal { get => _invBal; set => Set(ref _invBal, value); }
+        private string _gLNumber;
+        public string GLNumber { get => _gLNumber; set => Set(ref _gLNumber, value); }
+        private string _description;
+        public string Description { get => _description; set => Set(ref _description, value); }
+        private decimal? _accBal;
+        public decimal? AccBal { get => _accBal; set => Set(ref _accBal, value); }
+        private decimal? _invBal;
+        public decimal? InvBal { get => _invBal; set => Set(ref _invBal, value); }
         private decimal _variance;
         public decimal Variance { get => _variance; set => Set(ref _variance, value); }
     }
@@ -1299,10 +1305,10 @@ namespace Palladium.Entities
         public decimal Amount { get => _amount; set => Set(ref _amount, value); }
         private string _description;
         public string Description { get => _description; set => Set(ref _description, value); }
-        private string _userSerialData;
-        public string UserSerialData { get => _userSerialData; set => Set(ref _userSerialData, value); }
-        private int _serialLotType;
-        public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
+        private List<SerialNumberEntity> _userSerialData;
+        public List<SerialNumberEntity> UserSerialData { get => _userSerialData; set => Set(ref _userSerialData, value); }
+        private string _serialLotType;
+        public string SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private bool _isSerialDimension;
         public bool IsSerialDimension { get => _isSerialDimension; set => Set(ref _isSerialDimension, value); }
         private int _lineNumber;
@@ -1313,8 +1319,8 @@ namespace Palladium.Entities
 
     public partial class InvTransferDocEntity : BaseEntity
     {
-        private DateTime? _journalDate;
-        public DateTime? JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
+        private DateTime _journalDate;
+        public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private string _fromLocation;
         public string FromLocation { get => _fromLocation; set => Set(ref _fromLocation, value); }
         private string _transferDocID;
@@ -1833,8 +1839,8 @@ namespace Palladium.Entities
         public string InvDocID { get => _invDocID; set => Set(ref _invDocID, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _docLnNumber;
-        public string DocLnNumber { get => _docLnNumber; set => Set(ref _docLnNumber, value); }
+        private int _docLnNumber;
+        public int DocLnNumber { get => _docLnNumber; set => Set(ref _docLnNumber, value); }
         private Guid _transactionGUID;
         public Guid TransactionGUID { get => _transactionGUID; set => Set(ref _transactionGUID, value); }
         private int _dimensionID;
@@ -2764,12 +2770,12 @@ namespace Palladium.Entities
         public long IJBNumber { get => _iJBNumber; set => Set(ref _iJBNumber, value); }
         private long _rCNumber;
         public long RCNumber { get => _rCNumber; set => Set(ref _rCNumber, value); }
-        private string _dANumber;
-        public string DANumber { get => _dANumber; set => Set(ref _dANumber, value); }
+        private long _dANumber;
+        public long DANumber { get => _dANumber; set => Set(ref _dANumber, value); }
         private long _pINumber;
         public long PINumber { get => _pINumber; set => Set(ref _pINumber, value); }
-        private string _pONumber;
-        public string PONumber { get => _pONumber; set => Set(ref _pONumber, value); }
+        private long _pONumber;
+        public long PONumber { get => _pONumber; set => Set(ref _pONumber, value); }
         private long _dPNumber;
         public long DPNumber { get => _dPNumber; set => Set(ref _dPNumber, value); }
         private long _jENumber;
@@ -2778,8 +2784,8 @@ namespace Palladium.Entities
         public long DNNumber { get => _dNNumber; set => Set(ref _dNNumber, value); }
         private long _rQNumber;
         public long RQNumber { get => _rQNumber; set => Set(ref _rQNumber, value); }
-        private string _quSysNumber;
-        public string QuSysNumber { get => _quSysNumber; set => Set(ref _quSysNumber, value); }
+        private long _quSysNumber;
+        public long QuSysNumber { get => _quSysNumber; set => Set(ref _quSysNumber, value); }
         private long _gVNumber;
         public long GVNumber { get => _gVNumber; set => Set(ref _gVNumber, value); }
         private long _tKNumber;
@@ -2800,8 +2806,8 @@ namespace Palladium.Entities
         public long WPNumber { get => _wPNumber; set => Set(ref _wPNumber, value); }
         private long _iWONumber;
         public long IWONumber { get => _iWONumber; set => Set(ref _iWONumber, value); }
-        private string _pYNumber;
-        public string PYNumber { get => _pYNumber; set => Set(ref _pYNumber, value); }
+        private long _pYNumber;
+        public long PYNumber { get => _pYNumber; set => Set(ref _pYNumber, value); }
         private long _cBNumber;
         public long CBNumber { get => _cBNumber; set => Set(ref _cBNumber, value); }
         private long _pRONumber;
@@ -3498,42 +3504,42 @@ namespace Palladium.Entities
         public string Doc17 { get => _doc17; set => Set(ref _doc17, value); }
         private string _doc18;
         public string Doc18 { get => _doc18; set => Set(ref _doc18, value); }
-        private string _rec1;
-        public string Rec1 { get => _rec1; set => Set(ref _rec1, value); }
-        private string _rec2;
-        public string Rec2 { get => _rec2; set => Set(ref _rec2, value); }
-        private string _rec3;
-        public string Rec3 { get => _rec3; set => Set(ref _rec3, value); }
-        private string _rec4;
-        public string Rec4 { get => _rec4; set => Set(ref _rec4, value); }
-        private string _rec5;
-        public string Rec5 { get => _rec5; set => Set(ref _rec5, value); }
-        private string _rec6;
-        public string Rec6 { get => _rec6; set => Set(ref _rec6, value); }
-        private string _rec7;
-        public string Rec7 { get => _rec7; set => Set(ref _rec7, value); }
-        private string _rec8;
-        public string Rec8 { get => _rec8; set => Set(ref _rec8, value); }
-        private string _rec9;
-        public string Rec9 { get => _rec9; set => Set(ref _rec9, value); }
-        private string _rec10;
-        public string Rec10 { get => _rec10; set => Set(ref _rec10, value); }
-        private string _rec11;
-        public string Rec11 { get => _rec11; set => Set(ref _rec11, value); }
-        private string _rec12;
-        public string Rec12 { get => _rec12; set => Set(ref _rec12, value); }
-        private string _rec13;
-        public string Rec13 { get => _rec13; set => Set(ref _rec13, value); }
-        private string _rec14;
-        public string Rec14 { get => _rec14; set => Set(ref _rec14, value); }
-        private string _rec15;
-        public string Rec15 { get => _rec15; set => Set(ref _rec15, value); }
-        private string _rec16;
-        public string Rec16 { get => _rec16; set => Set(ref _rec16, value); }
-        private string _rec17;
-        public string Rec17 { get => _rec17; set => Set(ref _rec17, value); }
-        private string _rec18;
-        public string Rec18 { get => _rec18; set => Set(ref _rec18, value); }
+        private bool _rec1;
+        public bool Rec1 { get => _rec1; set => Set(ref _rec1, value); }
+        private bool _rec2;
+        public bool Rec2 { get => _rec2; set => Set(ref _rec2, value); }
+        private bool _rec3;
+        public bool Rec3 { get => _rec3; set => Set(ref _rec3, value); }
+        private bool _rec4;
+        public bool Rec4 { get => _rec4; set => Set(ref _rec4, value); }
+        private bool _rec5;
+        public bool Rec5 { get => _rec5; set => Set(ref _rec5, value); }
+        private bool _rec6;
+        public bool Rec6 { get => _rec6; set => Set(ref _rec6, value); }
+        private bool _rec7;
+        public bool Rec7 { get => _rec7; set => Set(ref _rec7, value); }
+        private bool _rec8;
+        public bool Rec8 { get => _rec8; set => Set(ref _rec8, value); }
+        private bool _rec9;
+        public bool Rec9 { get => _rec9; set => Set(ref _rec9, value); }
+        private bool _rec10;
+        public bool Rec10 { get => _rec10; set => Set(ref _rec10, value); }
+        private bool _rec11;
+        public bool Rec11 { get => _rec11; set => Set(ref _rec11, value); }
+        private bool _rec12;
+        public bool Rec12 { get => _rec12; set => Set(ref _rec12, value); }
+        private bool _rec13;
+        public bool Rec13 { get => _rec13; set => Set(ref _rec13, value); }
+        private bool _rec14;
+        public bool Rec14 { get => _rec14; set => Set(ref _rec14, value); }
+        private bool _rec15;
+        public bool Rec15 { get => _rec15; set => Set(ref _rec15, value); }
+        private bool _rec16;
+        public bool Rec16 { get => _rec16; set => Set(ref _rec16, value); }
+        private bool _rec17;
+        public bool Rec17 { get => _rec17; set => Set(ref _rec17, value); }
+        private bool _rec18;
+        public bool Rec18 { get => _rec18; set => Set(ref _rec18, value); }
     }
 
     public partial class OrderDocDADTEntity : BaseEntity
@@ -3544,8 +3550,8 @@ namespace Palladium.Entities
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private string _location;
         public string Location { get => _location; set => Set(ref _location, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        private dynamic _binId;
+        public dynamic BinId { get => _binId; set => Set(ref _binId, value); }
         private string _binCode;
         public string BinCode { get => _binCode; set => Set(ref _binCode, value); }
         private string _taxCode;
@@ -3970,8 +3976,8 @@ namespace Palladium.Entities
         public string SellStockUnit { get => _sellStockUnit; set => Set(ref _sellStockUnit, value); }
         private string _vendorName;
         public string VendorName { get => _vendorName; set => Set(ref _vendorName, value); }
-        private string _outstanding;
-        public string Outstanding { get => _outstanding; set => Set(ref _outstanding, value); }
+        private decimal _outstanding;
+        public decimal Outstanding { get => _outstanding; set => Set(ref _outstanding, value); }
         private decimal _cashPrice;
         public decimal CashPrice { get => _cashPrice; set => Set(ref _cashPrice, value); }
         private string _documentNumber;
@@ -3988,8 +3994,8 @@ namespace Palladium.Entities
     {
         private bool _isExpiryDate;
         public bool IsExpiryDate { get => _isExpiryDate; set => Set(ref _isExpiryDate, value); }
-        private long _binID;
-        public long BinID { get => _binID; set => Set(ref _binID, value); }
+        private long? _binID;
+        public long? BinID { get => _binID; set => Set(ref _binID, value); }
         private DateTime? _expiryDate;
         public DateTime? ExpiryDate { get => _expiryDate; set => Set(ref _expiryDate, value); }
         private int _serialLotType;

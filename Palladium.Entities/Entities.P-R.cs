@@ -97,8 +97,8 @@ namespace Palladium.Entities
         public string ERPURL { get => _eRPURL; set => Set(ref _eRPURL, value); }
         private string _eRPUser;
         public string ERPUser { get => _eRPUser; set => Set(ref _eRPUser, value); }
-        private string _embType;
-        public string EmbType { get => _embType; set => Set(ref _embType, value); }
+        private int _embType;
+        public int EmbType { get => _embType; set => Set(ref _embType, value); }
         private bool _usePosPricelist;
         public bool UsePosPricelist { get => _usePosPricelist; set => Set(ref _usePosPricelist, value); }
         private string _embFlag;
@@ -127,16 +127,16 @@ namespace Palladium.Entities
         public decimal DropWarn { get => _dropWarn; set => Set(ref _dropWarn, value); }
         private decimal _dropReq;
         public decimal DropReq { get => _dropReq; set => Set(ref _dropReq, value); }
-        private string _embBarSt;
-        public string EmbBarSt { get => _embBarSt; set => Set(ref _embBarSt, value); }
+        private int _embBarSt;
+        public int EmbBarSt { get => _embBarSt; set => Set(ref _embBarSt, value); }
         private int _embBarEnd;
         public int EmbBarEnd { get => _embBarEnd; set => Set(ref _embBarEnd, value); }
-        private string _embQtySt;
-        public string EmbQtySt { get => _embQtySt; set => Set(ref _embQtySt, value); }
+        private int _embQtySt;
+        public int EmbQtySt { get => _embQtySt; set => Set(ref _embQtySt, value); }
         private int _embQtyEnd;
         public int EmbQtyEnd { get => _embQtyEnd; set => Set(ref _embQtyEnd, value); }
-        private string _embPriceSt;
-        public string EmbPriceSt { get => _embPriceSt; set => Set(ref _embPriceSt, value); }
+        private int _embPriceSt;
+        public int EmbPriceSt { get => _embPriceSt; set => Set(ref _embPriceSt, value); }
         private int _embPriceEnd;
         public int EmbPriceEnd { get => _embPriceEnd; set => Set(ref _embPriceEnd, value); }
         private int _numberOfHoursFromLastSynch;
@@ -249,8 +249,9 @@ namespace Palladium.Entities
         public string Location { get => _location; set => Set(ref _location, value); }
         private int _lineNo;
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        // One bin's id, or the comma list of the bins a line is picked from.
+        private dynamic _binId;
+        public dynamic BinId { get => _binId; set => Set(ref _binId, value); }
         private List<SerialNumberEntity> _userData;
         public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
         private string _pickStatus;
@@ -515,12 +516,12 @@ namespace Palladium.Entities
         public string PartDesc { get => _partDesc; set => Set(ref _partDesc, value); }
         private decimal _lineTaxAmtF;
         public decimal LineTaxAmtF { get => _lineTaxAmtF; set => Set(ref _lineTaxAmtF, value); }
-        private string _taxObj;
-        public string TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
+        private byte[] _taxObj;
+        public byte[] TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
         private int _billingMethod;
         public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
-        private int _transactionFieldID;
-        public int TransactionFieldID { get => _transactionFieldID; set => Set(ref _transactionFieldID, value); }
+        private Guid _transactionFieldID;
+        public Guid TransactionFieldID { get => _transactionFieldID; set => Set(ref _transactionFieldID, value); }
         private decimal _lineTotInc;
         public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
         private int _itemType;
@@ -601,8 +602,8 @@ namespace Palladium.Entities
         public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private List<SerialNumberEntity> _userData;
         public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
-        private string _userDataFromRequisition;
-        public string UserDataFromRequisition { get => _userDataFromRequisition; set => Set(ref _userDataFromRequisition, value); }
+        private List<SerialNumberEntity> _userDataFromRequisition;
+        public List<SerialNumberEntity> UserDataFromRequisition { get => _userDataFromRequisition; set => Set(ref _userDataFromRequisition, value); }
         private DateTime _createdDate;
         public DateTime CreatedDate { get => _createdDate; set => Set(ref _createdDate, value); }
         private DateTime _updatedDate;
@@ -631,8 +632,8 @@ namespace Palladium.Entities
         public decimal Qty { get => _qty; set => Set(ref _qty, value); }
         private int _revisionNumber;
         public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
-        private List<DateTime> _revisionDate;
-        public List<DateTime> RevisionDate { get => _revisionDate; set => Set(ref _revisionDate, value); }
+        private DateTime _revisionDate;
+        public DateTime RevisionDate { get => _revisionDate; set => Set(ref _revisionDate, value); }
     }
 
     public partial class ProcessDocEntity : BaseEntity
@@ -689,8 +690,8 @@ namespace Palladium.Entities
         public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _deliveryCostF;
         public decimal DeliveryCostF { get => _deliveryCostF; set => Set(ref _deliveryCostF, value); }
-        private bool _isInternalAsset;
-        public bool IsInternalAsset { get => _isInternalAsset; set => Set(ref _isInternalAsset, value); }
+        private bool? _isInternalAsset;
+        public bool? IsInternalAsset { get => _isInternalAsset; set => Set(ref _isInternalAsset, value); }
         private string _ownerDetails;
         public string OwnerDetails { get => _ownerDetails; set => Set(ref _ownerDetails, value); }
         private string _customerDetails;

@@ -139,7 +139,7 @@ namespace Palladium.Entities
         public string Type { get => _type; set => Set(ref _type, value); }
     }
 
-    public partial class SOEdconEntity : BaseEntity
+    public partial class SOEdconEntity : SOZenvafenEntity
     {
     }
 
@@ -207,24 +207,24 @@ namespace Palladium.Entities
 
     public partial class SalesDocInfoEntity : BaseEntity
     {
-        private long? _overdue;
-        public long? Overdue { get => _overdue; set => Set(ref _overdue, value); }
+        private decimal _overdue;
+        public decimal Overdue { get => _overdue; set => Set(ref _overdue, value); }
         private string _document;
         public string Document { get => _document; set => Set(ref _document, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private long? _amountDue;
-        public long? AmountDue { get => _amountDue; set => Set(ref _amountDue, value); }
-        private long? _currentDue;
-        public long? CurrentDue { get => _currentDue; set => Set(ref _currentDue, value); }
+        private decimal _amountDue;
+        public decimal AmountDue { get => _amountDue; set => Set(ref _amountDue, value); }
+        private decimal _currentDue;
+        public decimal CurrentDue { get => _currentDue; set => Set(ref _currentDue, value); }
         private string _reference;
         public string Reference { get => _reference; set => Set(ref _reference, value); }
-        private DateTime _documentDate;
-        public DateTime DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
-        private DateTime _requiredDate;
-        public DateTime RequiredDate { get => _requiredDate; set => Set(ref _requiredDate, value); }
-        private DateTime _dueDate;
-        public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
+        private DateTime? _documentDate;
+        public DateTime? DocumentDate { get => _documentDate; set => Set(ref _documentDate, value); }
+        private DateTime? _requiredDate;
+        public DateTime? RequiredDate { get => _requiredDate; set => Set(ref _requiredDate, value); }
+        private DateTime? _dueDate;
+        public DateTime? DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private bool _isSummary;
         public bool IsSummary { get => _isSummary; set => Set(ref _isSummary, value); }
         private string _term;
@@ -473,10 +473,10 @@ namespace Palladium.Entities
         public decimal TaxAmount2 { get => _taxAmount2; set => Set(ref _taxAmount2, value); }
         private bool _isNewInAdjust;
         public bool IsNewInAdjust { get => _isNewInAdjust; set => Set(ref _isNewInAdjust, value); }
-        private string _userDataFromRequisition;
-        public string UserDataFromRequisition { get => _userDataFromRequisition; set => Set(ref _userDataFromRequisition, value); }
-        private string _docLineNumber;
-        public string DocLineNumber { get => _docLineNumber; set => Set(ref _docLineNumber, value); }
+        private List<SerialNumberEntity> _userDataFromRequisition;
+        public List<SerialNumberEntity> UserDataFromRequisition { get => _userDataFromRequisition; set => Set(ref _userDataFromRequisition, value); }
+        private int _docLineNumber;
+        public int DocLineNumber { get => _docLineNumber; set => Set(ref _docLineNumber, value); }
         private bool _isNewInConvert;
         public bool IsNewInConvert { get => _isNewInConvert; set => Set(ref _isNewInConvert, value); }
         private decimal _lineAmount;
@@ -1013,8 +1013,8 @@ namespace Palladium.Entities
         public long NextRequisitionNumber { get => _nextRequisitionNumber; set => Set(ref _nextRequisitionNumber, value); }
         private string _requisitionNumber;
         public string RequisitionNumber { get => _requisitionNumber; set => Set(ref _requisitionNumber, value); }
-        private long _iRNumber;
-        public long IRNumber { get => _iRNumber; set => Set(ref _iRNumber, value); }
+        private string _iRNumber;
+        public string IRNumber { get => _iRNumber; set => Set(ref _iRNumber, value); }
         private int _revisionNumber;
         public int RevisionNumber { get => _revisionNumber; set => Set(ref _revisionNumber, value); }
         private Guid _orderDocGUID;
@@ -1125,8 +1125,8 @@ namespace Palladium.Entities
         public string EDIDescription { get => _eDIDescription; set => Set(ref _eDIDescription, value); }
         private string _gLN;
         public string GLN { get => _gLN; set => Set(ref _gLN, value); }
-        private ObservableCollection<string> _eDISwitch;
-        public ObservableCollection<string> EDISwitch { get => _eDISwitch; set => Set(ref _eDISwitch, value); }
+        private string _eDISwitch;
+        public string EDISwitch { get => _eDISwitch; set => Set(ref _eDISwitch, value); }
         private bool _isInactive;
         public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
     }
@@ -1163,8 +1163,8 @@ namespace Palladium.Entities
         public decimal YTDSales { get => _yTDSales; set => Set(ref _yTDSales, value); }
         private bool _isWorkshopTechnician;
         public bool IsWorkshopTechnician { get => _isWorkshopTechnician; set => Set(ref _isWorkshopTechnician, value); }
-        private long _iD;
-        public long ID { get => _iD; set => Set(ref _iD, value); }
+        private Guid _iD;
+        public Guid ID { get => _iD; set => Set(ref _iD, value); }
         private bool _inactive;
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
         private byte[] _picture;
@@ -1219,18 +1219,18 @@ namespace Palladium.Entities
         public Guid UID { get => _uID; set => Set(ref _uID, value); }
         private int _count;
         public int Count { get => _count; set => Set(ref _count, value); }
-        private string _valueFrom;
-        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
-        private string _valueTo;
-        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
+        private decimal _valueFrom;
+        public decimal ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
+        private decimal _valueTo;
+        public decimal ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _discPerc;
         public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private int _lineNo;
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
-        private string _oldValueFrom;
-        public string OldValueFrom { get => _oldValueFrom; set => Set(ref _oldValueFrom, value); }
-        private string _oldValueTo;
-        public string OldValueTo { get => _oldValueTo; set => Set(ref _oldValueTo, value); }
+        private decimal _oldValueFrom;
+        public decimal OldValueFrom { get => _oldValueFrom; set => Set(ref _oldValueFrom, value); }
+        private decimal _oldValueTo;
+        public decimal OldValueTo { get => _oldValueTo; set => Set(ref _oldValueTo, value); }
     }
 
     public partial class SalesPersonsTEntity : BaseEntity
@@ -1267,20 +1267,20 @@ namespace Palladium.Entities
 
     public partial class SalesREBulkPartialEntity : BaseEntity
     {
-        private string _salesREDTData;
-        public string SalesREDTData { get => _salesREDTData; set => Set(ref _salesREDTData, value); }
-        private string _salesREData;
-        public string SalesREData { get => _salesREData; set => Set(ref _salesREData, value); }
-        private string _accountData;
-        public string AccountData { get => _accountData; set => Set(ref _accountData, value); }
-        private string _invImageData;
-        public string InvImageData { get => _invImageData; set => Set(ref _invImageData, value); }
-        private string _dimensionData;
-        public string DimensionData { get => _dimensionData; set => Set(ref _dimensionData, value); }
-        private string _invData;
-        public string InvData { get => _invData; set => Set(ref _invData, value); }
-        private string _invExData;
-        public string InvExData { get => _invExData; set => Set(ref _invExData, value); }
+        private List<SalesEntity> _salesREDTData;
+        public List<SalesEntity> SalesREDTData { get => _salesREDTData; set => Set(ref _salesREDTData, value); }
+        private List<SalesREEntity> _salesREData;
+        public List<SalesREEntity> SalesREData { get => _salesREData; set => Set(ref _salesREData, value); }
+        private List<AccountEntity> _accountData;
+        public List<AccountEntity> AccountData { get => _accountData; set => Set(ref _accountData, value); }
+        private List<InventoryImagesEntity> _invImageData;
+        public List<InventoryImagesEntity> InvImageData { get => _invImageData; set => Set(ref _invImageData, value); }
+        private List<DimensionsEntity> _dimensionData;
+        public List<DimensionsEntity> DimensionData { get => _dimensionData; set => Set(ref _dimensionData, value); }
+        private List<InventoryEntity> _invData;
+        public List<InventoryEntity> InvData { get => _invData; set => Set(ref _invData, value); }
+        private List<InvExEntity> _invExData;
+        public List<InvExEntity> InvExData { get => _invExData; set => Set(ref _invExData, value); }
     }
 
     public partial class SalesREDTCustomEntity : BaseEntity
@@ -1387,10 +1387,10 @@ namespace Palladium.Entities
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _paidBy;
         public string PaidBy { get => _paidBy; set => Set(ref _paidBy, value); }
-        private decimal _vAT;
-        public decimal VAT { get => _vAT; set => Set(ref _vAT, value); }
-        private decimal _total;
-        public decimal Total { get => _total; set => Set(ref _total, value); }
+        private decimal? _vAT;
+        public decimal? VAT { get => _vAT; set => Set(ref _vAT, value); }
+        private decimal? _total;
+        public decimal? Total { get => _total; set => Set(ref _total, value); }
         private DateTime? _lastProcDate;
         public DateTime? LastProcDate { get => _lastProcDate; set => Set(ref _lastProcDate, value); }
         private string _accountNumber;
@@ -1399,8 +1399,8 @@ namespace Palladium.Entities
         public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
         private string _reference;
         public string Reference { get => _reference; set => Set(ref _reference, value); }
-        private decimal _subTotal;
-        public decimal SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
+        private decimal? _subTotal;
+        public decimal? SubTotal { get => _subTotal; set => Set(ref _subTotal, value); }
         private string _additionalInfo;
         public string AdditionalInfo { get => _additionalInfo; set => Set(ref _additionalInfo, value); }
         private string _notes;
@@ -1413,14 +1413,14 @@ namespace Palladium.Entities
         public string CustomerNumber { get => _customerNumber; set => Set(ref _customerNumber, value); }
         private string _shipTo;
         public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
-        private decimal _discountAmount;
-        public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
+        private decimal? _discountAmount;
+        public decimal? DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private string _inventoryNumber;
         public string InventoryNumber { get => _inventoryNumber; set => Set(ref _inventoryNumber, value); }
         private bool _isSelected;
         public bool IsSelected { get => _isSelected; set => Set(ref _isSelected, value); }
-        private decimal _discountPerc;
-        public decimal DiscountPerc { get => _discountPerc; set => Set(ref _discountPerc, value); }
+        private decimal? _discountPerc;
+        public decimal? DiscountPerc { get => _discountPerc; set => Set(ref _discountPerc, value); }
         private string _location;
         public string Location { get => _location; set => Set(ref _location, value); }
         private decimal _lineTaxAmt;
@@ -1586,8 +1586,8 @@ namespace Palladium.Entities
         public int SerialLotType { get => _serialLotType; set => Set(ref _serialLotType, value); }
         private string _oldSerialNumber;
         public string OldSerialNumber { get => _oldSerialNumber; set => Set(ref _oldSerialNumber, value); }
-        private long _binId;
-        public long BinId { get => _binId; set => Set(ref _binId, value); }
+        private dynamic _binId;
+        public dynamic BinId { get => _binId; set => Set(ref _binId, value); }
         private int _lineNumber;
         public int LineNumber { get => _lineNumber; set => Set(ref _lineNumber, value); }
         private decimal _oldQuantity;
@@ -1730,6 +1730,24 @@ namespace Palladium.Entities
 
     public partial class SerialTrackingEntity : BaseEntity
     {
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private string _serialNumber;
+        public string SerialNumber { get => _serialNumber; set => Set(ref _serialNumber, value); }
+        private string _status;
+        public string Status { get => _status; set => Set(ref _status, value); }
+        private string _statusNext;
+        public string StatusNext { get => _statusNext; set => Set(ref _statusNext, value); }
+        private string _location;
+        public string Location { get => _location; set => Set(ref _location, value); }
+        private string _locationNext;
+        public string LocationNext { get => _locationNext; set => Set(ref _locationNext, value); }
+        private decimal _locExtCount;
+        public decimal LocExtCount { get => _locExtCount; set => Set(ref _locExtCount, value); }
+        private decimal _trackCount;
+        public decimal TrackCount { get => _trackCount; set => Set(ref _trackCount, value); }
+        private decimal _serialExtCount;
+        public decimal SerialExtCount { get => _serialExtCount; set => Set(ref _serialExtCount, value); }
     }
 
     public partial class ServiceTypesEntity : BaseEntity
@@ -1834,18 +1852,18 @@ namespace Palladium.Entities
         public string ServiceableItemDescription { get => _serviceableItemDescription; set => Set(ref _serviceableItemDescription, value); }
         private bool _isInactive;
         public bool IsInactive { get => _isInactive; set => Set(ref _isInactive, value); }
-        private DateTime _lastServiceDate;
-        public DateTime LastServiceDate { get => _lastServiceDate; set => Set(ref _lastServiceDate, value); }
-        private DateTime _nextServiceDate;
-        public DateTime NextServiceDate { get => _nextServiceDate; set => Set(ref _nextServiceDate, value); }
+        private DateTime? _lastServiceDate;
+        public DateTime? LastServiceDate { get => _lastServiceDate; set => Set(ref _lastServiceDate, value); }
+        private DateTime? _nextServiceDate;
+        public DateTime? NextServiceDate { get => _nextServiceDate; set => Set(ref _nextServiceDate, value); }
         private string _shipTo;
         public string ShipTo { get => _shipTo; set => Set(ref _shipTo, value); }
         private string _addInfo;
         public string AddInfo { get => _addInfo; set => Set(ref _addInfo, value); }
         private string _createdBy;
         public string CreatedBy { get => _createdBy; set => Set(ref _createdBy, value); }
-        private string _serviceableItemImageList;
-        public string ServiceableItemImageList { get => _serviceableItemImageList; set => Set(ref _serviceableItemImageList, value); }
+        private ObservableCollection<ImageDataEntity> _serviceableItemImageList;
+        public ObservableCollection<ImageDataEntity> ServiceableItemImageList { get => _serviceableItemImageList; set => Set(ref _serviceableItemImageList, value); }
         private string _serviceableItemTypeCode;
         public string ServiceableItemTypeCode { get => _serviceableItemTypeCode; set => Set(ref _serviceableItemTypeCode, value); }
         private string _assetDesc;
@@ -2382,10 +2400,10 @@ namespace Palladium.Entities
         public int DiscValueFrom { get => _discValueFrom; set => Set(ref _discValueFrom, value); }
         private int _discValueTo;
         public int DiscValueTo { get => _discValueTo; set => Set(ref _discValueTo, value); }
-        private string _valueFrom;
-        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
-        private string _valueTo;
-        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
+        private decimal _valueFrom;
+        public decimal ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
+        private decimal _valueTo;
+        public decimal ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private int _type;
         public int Type { get => _type; set => Set(ref _type, value); }
         private DateTime _updatedDate;
@@ -2396,24 +2414,24 @@ namespace Palladium.Entities
     {
         private Guid _matrixID;
         public Guid MatrixID { get => _matrixID; set => Set(ref _matrixID, value); }
-        private string _valueFrom;
-        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
-        private string _valueTo;
-        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
+        private decimal _valueFrom;
+        public decimal ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
+        private decimal _valueTo;
+        public decimal ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private int _type;
         public int Type { get => _type; set => Set(ref _type, value); }
         private decimal _discPerc;
         public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
-        private string _oldValueFrom;
-        public string OldValueFrom { get => _oldValueFrom; set => Set(ref _oldValueFrom, value); }
-        private string _oldValueTo;
-        public string OldValueTo { get => _oldValueTo; set => Set(ref _oldValueTo, value); }
+        private decimal _oldValueFrom;
+        public decimal OldValueFrom { get => _oldValueFrom; set => Set(ref _oldValueFrom, value); }
+        private decimal _oldValueTo;
+        public decimal OldValueTo { get => _oldValueTo; set => Set(ref _oldValueTo, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
         private bool _inactive;
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
-        private string _oldDiscPerc;
-        public string OldDiscPerc { get => _oldDiscPerc; set => Set(ref _oldDiscPerc, value); }
+        private decimal _oldDiscPerc;
+        public decimal OldDiscPerc { get => _oldDiscPerc; set => Set(ref _oldDiscPerc, value); }
         private bool _select;
         public bool Select { get => _select; set => Set(ref _select, value); }
         private int _lineNo;
@@ -2448,8 +2466,8 @@ namespace Palladium.Entities
         public List<TradeDiscTrackingEntity> Tracking { get => _tracking; set => Set(ref _tracking, value); }
         private List<TradeDiscountMatrixTypeDTEntity> _matrixTypesDT;
         public List<TradeDiscountMatrixTypeDTEntity> MatrixTypesDT { get => _matrixTypesDT; set => Set(ref _matrixTypesDT, value); }
-        private long _iD;
-        public long ID { get => _iD; set => Set(ref _iD, value); }
+        private Guid _iD;
+        public Guid ID { get => _iD; set => Set(ref _iD, value); }
         private string _oldMatrixType;
         public string OldMatrixType { get => _oldMatrixType; set => Set(ref _oldMatrixType, value); }
     }
@@ -2462,10 +2480,10 @@ namespace Palladium.Entities
         public int LineNo { get => _lineNo; set => Set(ref _lineNo, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _valueFrom;
-        public string ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
-        private string _valueTo;
-        public string ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
+        private decimal _valueFrom;
+        public decimal ValueFrom { get => _valueFrom; set => Set(ref _valueFrom, value); }
+        private decimal _valueTo;
+        public decimal ValueTo { get => _valueTo; set => Set(ref _valueTo, value); }
         private decimal _discPerc;
         public decimal DiscPerc { get => _discPerc; set => Set(ref _discPerc, value); }
         private int _type;
@@ -3332,8 +3350,8 @@ namespace Palladium.Entities
         public string Message03 { get => _message03; set => Set(ref _message03, value); }
         private string _documentNumber;
         public string DocumentNumber { get => _documentNumber; set => Set(ref _documentNumber, value); }
-        private string _documentType;
-        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
+        private int _documentType;
+        public int DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private string _terms;
         public string Terms { get => _terms; set => Set(ref _terms, value); }
         private decimal _discountPercent;
@@ -3362,8 +3380,8 @@ namespace Palladium.Entities
         public decimal UnitPrice { get => _unitPrice; set => Set(ref _unitPrice, value); }
         private string _unitUsed;
         public string UnitUsed { get => _unitUsed; set => Set(ref _unitUsed, value); }
-        private string _physical;
-        public string Physical { get => _physical; set => Set(ref _physical, value); }
+        private int _physical;
+        public int Physical { get => _physical; set => Set(ref _physical, value); }
         private string _itemCode;
         public string ItemCode { get => _itemCode; set => Set(ref _itemCode, value); }
         private string _description;
@@ -3390,8 +3408,8 @@ namespace Palladium.Entities
         public decimal DiscountAmount { get => _discountAmount; set => Set(ref _discountAmount, value); }
         private decimal _discountPercentage;
         public decimal DiscountPercentage { get => _discountPercentage; set => Set(ref _discountPercentage, value); }
-        private string _documentType;
-        public string DocumentType { get => _documentType; set => Set(ref _documentType, value); }
+        private int _documentType;
+        public int DocumentType { get => _documentType; set => Set(ref _documentType, value); }
         private string _costCode;
         public string CostCode { get => _costCode; set => Set(ref _costCode, value); }
     }
@@ -3400,8 +3418,8 @@ namespace Palladium.Entities
     {
         private string _category;
         public string Category { get => _category; set => Set(ref _category, value); }
-        private string _physical;
-        public string Physical { get => _physical; set => Set(ref _physical, value); }
+        private int _physical;
+        public int Physical { get => _physical; set => Set(ref _physical, value); }
     }
 
     public partial class UtilityPervInventoryGroupEntity : BaseEntity
@@ -3410,8 +3428,8 @@ namespace Palladium.Entities
         public string SalesAcc { get => _salesAcc; set => Set(ref _salesAcc, value); }
         private string _purchAcc;
         public string PurchAcc { get => _purchAcc; set => Set(ref _purchAcc, value); }
-        private decimal _variance;
-        public decimal Variance { get => _variance; set => Set(ref _variance, value); }
+        private string _variance;
+        public string Variance { get => _variance; set => Set(ref _variance, value); }
         private string _invGroup;
         public string InvGroup { get => _invGroup; set => Set(ref _invGroup, value); }
         private string _description;
@@ -3482,8 +3500,8 @@ namespace Palladium.Entities
         public decimal TaxPercent10 { get => _taxPercent10; set => Set(ref _taxPercent10, value); }
         private string _taxControlAcc;
         public string TaxControlAcc { get => _taxControlAcc; set => Set(ref _taxControlAcc, value); }
-        private string _defaultExclusive;
-        public string DefaultExclusive { get => _defaultExclusive; set => Set(ref _defaultExclusive, value); }
+        private int _defaultExclusive;
+        public int DefaultExclusive { get => _defaultExclusive; set => Set(ref _defaultExclusive, value); }
     }
 
     public partial class UtilitySalesPersonEntity : BaseEntity
@@ -4014,12 +4032,13 @@ namespace Palladium.Entities
         public decimal ReturnQty { get => _returnQty; set => Set(ref _returnQty, value); }
         private string _partNumber;
         public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
-        private string _binId;
-        public string BinId { get => _binId; set => Set(ref _binId, value); }
+        // One bin's id, or the comma list of the bins a line is issued from.
+        private dynamic _binId;
+        public dynamic BinId { get => _binId; set => Set(ref _binId, value); }
         private decimal _postQty;
         public decimal PostQty { get => _postQty; set => Set(ref _postQty, value); }
-        private decimal? _postedQty;
-        public decimal? PostedQty { get => _postedQty; set => Set(ref _postedQty, value); }
+        private decimal _postedQty;
+        public decimal PostedQty { get => _postedQty; set => Set(ref _postedQty, value); }
         private bool _isSerailType;
         public bool IsSerailType { get => _isSerailType; set => Set(ref _isSerailType, value); }
         private string _location;

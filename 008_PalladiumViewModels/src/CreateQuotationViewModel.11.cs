@@ -122,10 +122,9 @@ namespace Palladium.ViewModels
                                                                                        _serialTypeData.Min, _serialTypeData.Max, _serialTypeData.Format,
                                                                                        _serialTypeData.IsMethod, _serialTypeData.Type,
                                                                                        _serialTypeData.IsExpiryDate, _serialTypeData.ExpiryDateAuth, TranTypeSerialNumbers.InvJobDelivery,
-                                                                                       string.Empty, _serialTypeData.InventorySerialType, _serialTypeData.DimProCode, useDim, (quant < 0), isDimension: usedim, IsCreditMemo: false, IsPJBToIJB: false, BinID: ProcessDocDTEntities.ElementAt(row).BinId.ToString(), IsAssignedSerialNumbersOnly: false, IsViewOnly: true, IsUserEntryEnabled: true, SerialNumberImportData: listInvBinExtRowid,
-                                                                                       isSNForStyluspen: false, isSNForCellPhone: false, isSNForCellPhoneBuild: false,
-                                                                                       isSNForCellUpgrade: false, IsAutoCreateLotNumber: _serialTypeData.IsAutoCreateLotNumber,
-                                                                                       IsAutoCreateLNPrefix: EnumHelper.GetDescriptionAttribute(_transactionType, true), IsLotGenerationStartsFrom: _serialTypeData.LotNumberStartsFrom);
+                                                                                       string.Empty, _serialTypeData.InventorySerialType, _serialTypeData.DimProCode, useDim, (quant < 0), binIds: ProcessDocDTEntities.ElementAt(row).BinId.ToString(), listAvailableInvBinQty: listInvBinExtRowid,
+                                                                                       isAutoCreateNo: _serialTypeData.IsAutoCreateLotNumber,
+                                                                                       affectedModule: EnumHelper.GetDescriptionAttribute(_transactionType, true), lotNumberStartsFrom: _serialTypeData.LotNumberStartsFrom);
 
 
                     // Passed to the picker when the document is being converted.

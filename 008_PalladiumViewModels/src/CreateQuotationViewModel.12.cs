@@ -649,7 +649,7 @@ namespace Palladium.ViewModels
 
                 // Row numbers are renumbered after any insert so that line numbers stay
                 // sequential.
-                CorrectRowNumberForAddDeleteRow();
+                CorrectRowNumberForAddDeleteRow(true);
             }
         }
     }

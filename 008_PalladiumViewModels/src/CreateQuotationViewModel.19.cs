@@ -558,7 +558,7 @@ namespace Palladium.ViewModels
                 procDocEntity.ProcessDocID = DocNumber;
                 procDocEntity.ServiceableItemCode = SelectedServiceableItemCode;
                 procDocEntity.JobTemplateID = SelectedJobTemplateCode != null ? JobTemplateCodeList
-                    .Where(s => s.CompanyName == SelectedJobTemplateCode).Select(x => x.JobTemplateID).FirstOrDefault() : Convert.ToInt64(null);
+                    .Where(s => s.CompanyName == SelectedJobTemplateCode.CompanyName).Select(x => x.JobTemplateID).FirstOrDefault() : Convert.ToInt64(null);
                 procDocEntity.OwnerCode = OwnerName;
                 procDocEntity.CustomerCode = CustomerName;
                 procDocEntity.CustomerDetails = CustomerDetails;
@@ -850,7 +850,7 @@ namespace Palladium.ViewModels
                                     processDocDTEntity.LineTaxAmtF = ProcessDocDTEntities[i].Tax;
                                 }
                                 processDocDTEntity.TaxCode = ProcessDocDTEntities[i].TaxCode;
-                                if (string.IsNullOrEmpty(processDocDTEntity.TaxObj) || processDocDTEntity.TaxObj.Length == 0)
+                                if (processDocDTEntity.TaxObj == null || processDocDTEntity.TaxObj.Length == 0)
                                 {
                                     TaxCodes = new clTaxCodes(modTxFunctions.PL_TaxType.TT_PURCHASE, ref connect);
                                     clTaxExemptions taxExemption = new clTaxExemptions();

@@ -6,6 +6,7 @@ using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using static NorreLio.Palladium.Common.Settings.mEntEnums;
 using System;
+using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
 using System.Windows.Forms;

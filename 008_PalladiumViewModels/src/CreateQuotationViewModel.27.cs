@@ -396,7 +396,7 @@ namespace Palladium.ViewModels
                     throw new NoDataFoundException(ExceptionMessage.UserNotFoundMessage);
                 }
 
-                OpenUserEntered(processdoc.UserName, processdoc.SystemDate);
+                OpenUserEntered(processdoc.UserName, processdoc.SystemDate.GetValueOrDefault());
             }
             catch (Exception exceptionObj)
             {

@@ -45,7 +45,7 @@ namespace Palladium.ViewModels
                     transType = "Order";
                     isOrder = true;
                 }
-                if (_transactionType == WSTransactionType.QUOTE)
+                if (_transactionType == WSTransactionType.Quote)
                 {
                     transType = "Quote";
                     isQuote = true;
@@ -140,8 +140,8 @@ namespace Palladium.ViewModels
                             // stopping before the highest.
                             while (revmax > revoldid && iteratingrevision < revmax)
                             {
-                                var TableReportDatad = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == row && a.RevisionNumber == iteratingrevision.ToString()).ToList();
-                                var TableReportDatac = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == row && a.RevisionNumber == (iteratingrevision + 1).ToString()).ToList();
+                                var TableReportDatad = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == row && a.RevisionNumber == iteratingrevision).ToList();
+                                var TableReportDatac = dsOrigInv.tblInvDocDT.AsEnumerable().Where(a => a.uidTransactionFieldID == row && a.RevisionNumber == iteratingrevision + 1).ToList();
                                 foreach (var drv1 in TableReportDatad)
                                 {
                                     string row1 = drv1.TaxCode;

@@ -704,7 +704,7 @@ namespace Palladium.ViewModels
                         AdditionalInfo = serItem.AddInfo;
                         LoadJobTemplateCodeList(SelectedServiceableItemCode);
                         ServiceableItemsDB serviceableItemsDb = new ServiceableItemsDB();
-                        Task<ObservableCollection<ServiceableItemTypeOptFieldsEntity>> fieldstask = serviceableItemsDb.GetOptFieldsAndValueFromItemCode(serItem.ServiceableItemCode);
+                        var fieldstask = serviceableItemsDb.GetOptFieldsAndValueFromItemCode(serItem.ServiceableItemCode);
                         // Reading .Result blocks the UI thread until the fields are loaded.
                         ServiceableItemTypeFieldEntities = new ObservableCollection<ServiceableItemTypeOptFieldsEntity>(fieldstask.Result);
                         IsEnabledSameAsCustomer = false;

@@ -17,6 +17,9 @@ namespace Palladium.ViewModels
     {
         #region Methods
 
+        // The form the calls below use: EnumHelper's is an extension method, which no simple name reaches.
+        private static string GetDescriptionAttribute(Enum value, bool nameIfMissing = true) => EnumHelper.GetDescriptionAttribute(value, nameIfMissing);
+
         public async void SalesGridCellChanged(string fieldName, int row)
         {
             try

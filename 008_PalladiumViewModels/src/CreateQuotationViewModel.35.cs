@@ -155,7 +155,7 @@ namespace Palladium.ViewModels
                                 // the code and amount.
                                 if (taxLine.Count == 1 && ProcessDocDTEntities[i].Tax != 0)
                                 {
-                                    taxLine.DetailLine[0].EnterTaxAmount = ProcessDocDTEntities[i].Tax;
+                                    taxLine.get_DetailLine(0).EnterTaxAmount = ProcessDocDTEntities[i].Tax;
                                     ProcessDocDTEntities[i].Tax = taxLine.ReturnTotalTax();
                                 }
                                 else

@@ -69,7 +69,7 @@ namespace Palladium.ViewModels
 
                         _standardCost = standardCost;
 
-                        _invList = await _commonAccessDB.GetInventoryData(part, RetrieveCustomerSetting.Pricelist, _defaultOptions.GPCalcInvLevel, _defaultOptions.GPCalcLPP, DefaultInvLocation, Palladium.ViewModels.HelperClasses.CommonProperties.PL_oCurrentUser.UserName); //get inventory items stored in stock database
+                        _invList = await _commonAccessDB.GetInventoryData(part, RetrieveCustomerSetting.Pricelist, _defaultOptions.GPCalcInvLevel, _defaultOptions.GPCalcLPP, DefaultInvLocation, Palladium.ViewModels.HelperClasses.CommonProperties.PL_oCurrentUser.UserName, SystemVariables.IsBPToolsModes); //get inventory items stored in stock database
 
                         decimal? salesPrice = default(decimal);
 

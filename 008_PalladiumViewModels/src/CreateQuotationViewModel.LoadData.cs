@@ -559,7 +559,7 @@ namespace Palladium.ViewModels
                                     foreach (var serial in invoiceOrderSerial)
                                     {
                                         _serialNumber = new SerialNumberEntity();
-                                        if (serial.SerialLotType == SerialNumberType.isSerial)
+                                        if (serial.SerialLotType == (int)SerialNumberType.isSerial)
                                         {
                                             if (!string.IsNullOrEmpty(serial.Status))
                                             {

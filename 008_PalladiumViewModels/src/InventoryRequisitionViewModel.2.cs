@@ -26,7 +26,7 @@ namespace Palladium.ViewModels
         /// Runs after a navigation request. The target document number is fetched before the form
         /// is cleared, so a failed lookup leaves the current document on screen.
         /// </summary>
-        private async void Navigate(bool isPrevious, bool isCustomer)
+        private async void Navigate(bool isPrevious = true, bool isCustomer = false)
         {
             try
             {

@@ -713,7 +713,7 @@ namespace Palladium.ViewModels
 
                 if (SelectedInventoryRequisitionEntity.PartNumber != null)
                 {
-                    OpenLocationPicker(SelectedRowIndex);
+                    ValidatePartNumberLocation(SelectedRowIndex);
                 }
 
             }

@@ -247,7 +247,7 @@ namespace Palladium.ViewModels
                         {
                             // Hands over the quantity that was requested, so that
                             // AfterPickingSerialNumber can spot a difference and adjust the line.
-                            AfterPickingSerialNumber(row, qty, isDimension, result.Type);
+                            AfterPickingSerialNumber(row, qty, isDimension, (byte)result.Type);
                             return;
                         }
                         else

@@ -4,6 +4,8 @@ using System.Linq;
 using System.Runtime.CompilerServices;
 using System.Transactions;
 using System.Windows;
+using Palladium.Common.Enums;
+using Palladium.Common.Helpers;
 using Palladium.Common.Shared;
 using Palladium.CustomControls;
 using Palladium.Entities;

@@ -519,7 +519,7 @@ namespace Palladium.ViewModels
                 Palladium.Reports.dsInvoice ds = new Palladium.Reports.dsInvoice();
 
                 //Company checking
-                DataTable dt = await _contractBillingDB.GetCompanyData();
+                CompanyEntity dt = await _contractBillingDB.GetCompanyData();
 
                 // If null is returned the Report table has not been populated for company data
                 if (dt == null)
@@ -625,7 +625,7 @@ namespace Palladium.ViewModels
             Palladium.Reports.dsInvoice ds = new Palladium.Reports.dsInvoice();
 
             //Company checking
-            DataTable dt = await _contractBillingDB.GetCompanyData();
+            CompanyEntity dt = await _contractBillingDB.GetCompanyData();
 
             // If null is returned the Report table has not been populated for company data
             if (dt == null)

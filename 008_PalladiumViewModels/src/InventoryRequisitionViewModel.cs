@@ -325,7 +325,7 @@ namespace Palladium.ViewModels
                 this.ProcessJobNumbersList = new ObservableCollection<string>();
                 this.InventoryRequisitionEntities = new ObservableCollection<WorkshopWIPCompDTEntity>();
                 OpenJobPickerClickCommand = new RelayCommand(OpenJobPickerClick);
-                OpenFileBrowserCommand = new RelayCommand(OpenFileBrowser);
+                OpenFileBrowserCommand = new RelayCommand(FileAttachTransaction);
                 ClearFormCommand = new RelayCommand(NewButtonClick);
                 PreviousDocNumberCommand = new RelayCommand(NavigatePreviousDocNumber);
                 NextDocNumberCommand = new RelayCommand(NavigateNextDocNumber);
@@ -400,7 +400,7 @@ namespace Palladium.ViewModels
                 if (data == null)
                     throw new NoDataFoundException(ExceptionMessage.UserNotFoundMessage);
 
-                OpenUserEntered(data.UserName, data.SystemDate);
+                OpenUserEntered(data.UserName, data.SystemDate.GetValueOrDefault());
             }
             catch (Exception ex)
             {
@@ -564,7 +564,7 @@ namespace Palladium.ViewModels
                 // passed as a real document number. addIncrement is passed through to the shared
                 // workshop numbering helper.
                 var helperEntity = new SalesHelperEntity { NextRequisitionNumber = nextDocNumber == 0 ? _nextDocNumber : nextDocNumber, DocumentType = SystemVariables.WInventoryRequisitionNumber, RequisitionNumber = SystemVariables.WInventoryRequisitionNumber.ToUpper(), IRNumber = CommonProperties.PL_oCurrentUser.WSWIPNumber, TransactionType = (byte)WSTransactionType.TRAN_TYPE_IR };
-                string[] nextDocNumberList = CommonFunctions.GetNextDocNumberWorkshop(helperEntity, addIncrement);
+                var nextDocNumberList = CommonFunctions.GetNextDocNumberWorkshop(helperEntity, addIncrement);
                 // Only the first element of the helper's result is used as the formatted document
                 // number.
                 return Convert.ToString(nextDocNumberList[0]);

@@ -128,7 +128,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                     db.Execute("UPDATE " + table + " SET strEDI = @SQNew WHERE strEDI = @SQOld", new { SQNew = edi.EDI, SQOld = old });
                 db.Execute("DELETE FROM tblSalesOrderEDIs WHERE strEDI = @SQOld", new { SQOld = old });
                 db.Execute("INSERT INTO tblSalesOrderEDIs (strEDI, strEDIDescription, strEDISwitch, strFTPAddress, strFTPUser, strFTPPassword, bitInactive, strGLN, dteRowUpdated) VALUES (@SQEDI, @SQDesc, @SQSwitch, @SQFTP, @SQUser, @SQPassword, @SQInactive, @SQGLN, GETDATE())",
-                    new { SQEDI = edi.EDI, SQDesc = edi.EDIDescription, SQSwitch = edi.EDISwitch == null ? null : string.Join(",", edi.EDISwitch), SQFTP = edi.FTPAddress, SQUser = edi.FTPUser, SQPassword = edi.FTPPassword, SQInactive = edi.IsInactive, SQGLN = edi.GLN });
+                    new { SQEDI = edi.EDI, SQDesc = edi.EDIDescription, SQSwitch = edi.EDISwitch, SQFTP = edi.FTPAddress, SQUser = edi.FTPUser, SQPassword = edi.FTPPassword, SQInactive = edi.IsInactive, SQGLN = edi.GLN });
                 db.Execute("DELETE FROM tblSalesOrderEDICustomers WHERE strEDI = @SQEDI", new { SQEDI = edi.EDI });
                 foreach (var customer in CustomerEntities ?? new ObservableCollection<SalesOrderEDICustomerEntity>())
                     db.Execute("INSERT INTO tblSalesOrderEDICustomers (strEDI, strCustName, strGLN) VALUES (@SQEDI, @SQCust, @SQGLN)", new { SQEDI = edi.EDI, SQCust = customer.Code, SQGLN = customer.GLN });
@@ -259,7 +259,7 @@ namespace Palladium.BusinessService.AccountsReceivable
                     new { SQID = id, SQCust = track.CustName, SQTax = track.TaxCode, SQPart = track.PartNumber, SQUser = track.UserName, SQRun = track.IntRunDate, SQSub = track.IntSubTotal, SQVAT = track.IntVAT, SQTotal = track.IntTotal, SQDoc = track.DocNumber });
                 foreach (var line in track.IntBillTrackingDTEntityList ?? new List<IntBillTrackingDTEntity>())
                     db.Execute("INSERT INTO tblIntBillTrackingDT (lngIntBillTrackID, strDocNumber, dteIntFromDate, decDocAmount, intIntDays, decIntAmtExcl, decIntAmtTax, decIntAmtIncl) VALUES (@SQID, @SQDoc, @SQFrom, @SQAmount, @SQDays, @SQExcl, @SQTax, @SQIncl)",
-                        new { SQID = id, SQDoc = line.DocNumber, SQFrom = line.IntFromDate, SQAmount = line.DocAmount, SQDays = int.TryParse(line.IntDays, out int days) ? days : 0, SQExcl = line.IntAmtExcl, SQTax = line.IntAmtTax, SQIncl = line.IntAmtIncl });
+                        new { SQID = id, SQDoc = line.DocNumber, SQFrom = line.IntFromDate, SQAmount = line.DocAmount, SQDays = line.IntDays, SQExcl = line.IntAmtExcl, SQTax = line.IntAmtTax, SQIncl = line.IntAmtIncl });
                 db.Execute("UPDATE tblCustTransDT SET dteIntDate = @SQRun WHERE lngCustTrID IN (SELECT lngCustTrID FROM tblCustTrans WHERE strInvDocID = @SQDoc)", new { SQRun = track.IntRunDate, SQDoc = track.DocNumber });
                 db.Commit();
             }

@@ -33,15 +33,33 @@ namespace Palladium.BusinessService.AccountsReceivable
     {
         public IEnumerable<SalesREEntity> GetAllSalesREBulkData() => Query<SalesREEntity>("SELECT " + SalesREPickerService.Columns + " FROM tblSalesRE ORDER BY strREName");
 
+        /// <summary>
+        /// Everything the bulk run needs at once: the entries, their lines as sales lines (with the
+        /// stored tax object), the accounts, the lines' items with their images, stock settings
+        /// and tax exemptions. No table keeps line dimensions of recurring entries: none come back.
+        /// </summary>
         public SalesREBulkPartialEntity GetSalesREBulkProcessData()
         {
+            const string lineItems = "(SELECT strPartNumber FROM tblSalesREDT)";
             return new SalesREBulkPartialEntity
             {
-                SalesREData = GetAllSalesREBulkData().ToList().JSONSerilaize(),
-                SalesREDTData = Query<SalesREDTCustomEntity>("SELECT * FROM tblSalesREDT ORDER BY strREName, intLineNo", null, "strLocation=Location,imgTaxObj=,bitAllowPrcChg=IsAllowPrcChg").JSONSerilaize(),
-                AccountData = Query<AccountEntity>("SELECT intGLNumber AS GLNumber, strDesc AS Description, intAccType AS AccType FROM tblAccounts ORDER BY intGLNumber").JSONSerilaize(),
-                InvData = Query<InvEntity>("SELECT I.strPartNumber AS PartNumber, I.strDesc AS [Desc], I.intType AS Type, I.strStockUnit AS StockUnit FROM tblInv I WHERE I.strPartNumber IN (SELECT strPartNumber FROM tblSalesREDT)").JSONSerilaize(),
-                InvExData = Query<InvExtEntity>("SELECT strPartNumber AS PartNumber, strLocName AS LocName, ISNULL(decAvail, 0) AS Avail, ISNULL(decOnHand, 0) AS OnHand FROM tblInvExt WHERE strPartNumber IN (SELECT strPartNumber FROM tblSalesREDT)").JSONSerilaize(),
+                SalesREData = GetAllSalesREBulkData().ToList(),
+                SalesREDTData = Query<SalesREDTCustomEntity>("SELECT * FROM tblSalesREDT ORDER BY strREName, intLineNo", null, "strLocation=Location,bitAllowPrcChg=IsAllowPrcChg").Select(line => new SalesEntity
+                {
+                    REName = line.REName, Number = line.PartNumber, Location = line.Location, Description = line.PartDesc, Qty = line.Qty, Unit = line.Unit,
+                    Price = line.PriceEaInc, OrigPrice = line.PriceEaInc, TaxCode = line.TaxCode, Tax = line.LineTaxAmt, Amount = line.LineTotInc, Type = line.Type,
+                    IsAllowChngPrice = line.IsAllowPrcChg != 0, TaxObject = line.imgTaxObj,
+                    Inv1 = line.InvField1, Inv2 = line.InvField2, Inv3 = line.InvField3, Inv4 = line.InvField4, Inv5 = line.InvField5, Inv6 = line.InvField6,
+                    Line1 = line.LineField1, Line2 = line.LineField2, Line3 = line.LineField3, Line4 = line.LineField4, Line5 = line.LineField5, Line6 = line.LineField6,
+                    Line7 = line.LineField7, Line8 = line.LineField8, Line9 = line.LineField9, Line10 = line.LineField10, Line11 = line.LineField11, Line12 = line.LineField12,
+                    DiscountPercentage = line.LineDiscPerc, OrigDiscountPercent = line.LineDiscPerc, Discount = line.LineDiscAmt, StockQty = line.StockQty, StockUnit = line.StockUnit,
+                    SalesPerson = line.SalesName ?? string.Empty, PreviousSalesperson = line.SalesName ?? string.Empty, TransactionFieldGUID = Guid.NewGuid()
+                }).ToList(),
+                AccountData = Query<AccountEntity>("SELECT intGLNumber AS GLNumber, strDesc AS Description, intAccType AS AccType FROM tblAccounts ORDER BY intGLNumber"),
+                InvImageData = Query<InventoryImagesEntity>("SELECT strPartNumber FROM tblInvImg WHERE strPartNumber IN " + lineItems),
+                DimensionData = new List<DimensionsEntity>(),
+                InvData = Query<InventoryEntity>("SELECT strPartNumber, ISNULL(intType, 0) AS Type, ISNULL(bitAllowPriceChg, 0) AS IsAllowPriceChg, ISNULL(decSellFromStock, 0) AS SellFromStock FROM tblInv WHERE strPartNumber IN " + lineItems),
+                InvExData = Query<InvExEntity>("SELECT strPartNumber, strTaxName FROM tblInvEx WHERE strPartNumber IN " + lineItems)
             };
         }
     }
@@ -84,19 +102,21 @@ namespace Palladium.BusinessService.AccountsReceivable
     {
         public CustomerEntity GetCustomerDescription(string customerNumber) => Single<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc, strEmail AS Email, strPhone AS Phone FROM tblCustomers WHERE strCustName = @SQCust", new { SQCust = customerNumber });
 
-        /// <summary>The customer's documents still owing on the session date, with how many days each is overdue (workshop ones or the others).</summary>
+        /// <summary>
+        /// The customer's open documents (workshop ones or the others) as 001's document info shows
+        /// them: the amount still owing, as current when due on or after the session date, else as
+        /// overdue; foreign documents in their currency.
+        /// </summary>
         public IEnumerable<SalesDocInfoEntity> GetOverdueInvoices(string customerNumber, DateTime sessionDate, bool IsFromWorkshop)
         {
-            var rows = Query<SalesDocInfoEntity>("SELECT T.strInvDocID AS Document, T.decInvAmount AS Total, T.strInvDepNumber AS Reference, T.dteJournalDate AS DocumentDate, ISNULL(I.dteRequired, T.dteJournalDate) AS RequiredDate, T.dteDueDate AS DueDate, I.strTerm AS Term, " +
-                "CAST((SELECT SUM(D.decAmount) FROM tblCustTransDT D WHERE D.lngCustTrID = T.lngCustTrID AND ISNULL(D.bitReversed, 0) = 0) AS bigint) AS AmountDue FROM tblCustTrans T LEFT JOIN tblInvoiceDoc I ON I.strInvDocID = T.strInvDocID " +
-                "WHERE T.strCustName = @SQCust AND ISNULL(T.bitSettled, 0) = 0 AND T.strInvDocID IS NOT NULL AND ISNULL(I.bitIsFromWorkshop, 0) = @SQWorkshop ORDER BY T.dteDueDate", new { SQCust = customerNumber, SQWorkshop = IsFromWorkshop });
-            foreach (var row in rows)
-            {
-                long days = (long)(sessionDate.Date - row.DueDate.Date).TotalDays;
-                row.Overdue = days > 0 ? days : 0;
-                row.CurrentDue = days > 0 ? 0 : row.AmountDue;
-            }
-            return rows.Where(r => r.Overdue > 0).ToList();
+            const string owing = "CASE T.bitIsForeign WHEN 0 THEN SUM(D.decAmount) ELSE SUM(D.decAmountF) END";
+            return Query<SalesDocInfoEntity>("SELECT ISNULL(T.strJEDocID, ISNULL(I.strInvDocID, T.strInvDepNumber)) AS Document, CASE WHEN ISNULL(T.strJEDocID, '') <> '' THEN '' ELSE ISNULL(T.strInvDepNumber, '') END AS Reference, " +
+                "T.dteJournalDate AS DocumentDate, ISNULL(I.dteRequired, T.dteDueDate) AS RequiredDate, CASE T.bitIsForeign WHEN 0 THEN T.decInvAmount ELSE T.decInvAmountF END AS Total, " + owing + " AS AmountDue, " +
+                "CASE WHEN T.dteDueDate >= @SQAsAt THEN " + owing + " ELSE 0 END AS CurrentDue, T.dteDueDate AS DueDate, CASE WHEN T.dteDueDate < @SQAsAt THEN " + owing + " ELSE 0 END AS Overdue, ISNULL(I.strTerm, '') AS Term " +
+                "FROM tblCustTrans T INNER JOIN tblCustTransDT D ON D.lngCustTrID = T.lngCustTrID LEFT JOIN tblInvoiceDoc I ON I.strInvDocID = T.strInvDocID " +
+                "WHERE T.decInvAmount <> 0 AND ISNULL(I.bitIsFromWorkshop, 0) = @SQWorkshop AND T.bitSettled = 0 AND T.strCustName = @SQCust " +
+                "GROUP BY I.strInvDocID, T.strJEDocID, T.strInvDepNumber, T.dteJournalDate, I.dteRequired, T.dteDueDate, T.bitIsForeign, T.decInvAmount, T.decInvAmountF, I.strTerm ORDER BY Document",
+                new { SQCust = customerNumber, SQAsAt = sessionDate.Date, SQWorkshop = IsFromWorkshop });
         }
 
         public IEnumerable<OrderDocDTEntity> GetOpenOrders(string customerNumber) => Lines(customerNumber, 1);
@@ -203,9 +223,9 @@ namespace Palladium.BusinessService.AccountsReceivable
                 var docs = GetCustomerCollectionLettersData(customer.CustName, asAtDate).ToList();
                 customer.TotalDue = docs.Sum(d => d.Total);
                 customer.Current = docs.Sum(d => d.Current);
-                customer.Period2 = docs.Sum(d => d.Period2Value).ToString("0.00");
-                customer.Period3 = docs.Sum(d => d.Period3Value).ToString("0.00");
-                customer.Period4 = docs.Sum(d => d.Period4Value).ToString("0.00");
+                customer.Period2 = docs.Sum(d => d.Period2Value);
+                customer.Period3 = docs.Sum(d => d.Period3Value);
+                customer.Period4 = docs.Sum(d => d.Period4Value);
             }
             return customers.Where(c => c.TotalDue != 0).ToList();
         }

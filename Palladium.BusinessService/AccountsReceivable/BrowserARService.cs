@@ -133,7 +133,7 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// <summary>What the customer has paid on the instalment contract and the arrears by the period end.</summary>
         public IEnumerable<HPContractAmountEntity> GetAmountForHPContract(string customerNumber, string invDocID, DateTime perionEndDate)
         {
-            return Query<HPContractAmountEntity>("SELECT CAST(ISNULL(SUM(CASE WHEN D.lngCustPayID IS NOT NULL THEN -D.decAmount ELSE 0 END), 0) AS nvarchar(30)) AS Payments, CAST(ISNULL(SUM(CASE WHEN D.dteIntDate IS NOT NULL THEN D.decAmount ELSE 0 END), 0) AS nvarchar(30)) AS PenaltyArrears " +
+            return Query<HPContractAmountEntity>("SELECT ISNULL(SUM(CASE WHEN D.lngCustPayID IS NOT NULL THEN -D.decAmount ELSE 0 END), 0) AS Payments, ISNULL(SUM(CASE WHEN D.dteIntDate IS NOT NULL THEN D.decAmount ELSE 0 END), 0) AS PenaltyArrears " +
                 "FROM tblCustTransDT D JOIN tblCustTrans T ON T.lngCustTrID = D.lngCustTrID WHERE T.strCustName = @SQCust AND T.strInvDocID = @SQDoc AND D.dteJournalDate <= @SQEnd AND ISNULL(D.bitReversed, 0) = 0", new { SQCust = customerNumber, SQDoc = invDocID, SQEnd = perionEndDate });
         }
 

@@ -7,7 +7,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// <summary>Customer categories (tblCustomerCat) and the users secured to them (tblCustomerCatSec).</summary>
     public class CustomerCategoriesService : ServiceBase
     {
-        private const string Map = "strDesc=Description,bitIsHP=IsHP,decISDefFinChrge=ISDefFinChrge,decISDefIns=ISDefIns,decISDefDep=ISDefDep,strInstallSaleTaxCode=,decArrPenalty=ArrPenalty";
+        private const string Map = "strDesc=Description,bitIsHP=IsHP,decISDefFinChrge=ISDefFinChrge,decISDefIns=ISDefIns,decISDefDep=ISDefDep,strInstallSaleTaxCode=InstallSaleTaxCode,decArrPenalty=ArrPenalty";
 
         public IEnumerable<CustomerCategoriesEntity> GetCustomerCategories(bool IsActive)
         {
@@ -47,8 +47,8 @@ namespace Palladium.BusinessService.AccountsReceivable
             string old = string.IsNullOrEmpty(customerCategoriesEntity.OldName) ? customerCategoriesEntity.CustCategory : customerCategoriesEntity.OldName;
             using (var db = Open(true))
             {
-                db.Execute("UPDATE tblCustomerCat SET strCustCategory = @strNew, strDesc = @strDesc, bitInactive = @bitInactive, bitIsHP = @bitIsHP, decISDefFinChrge = @decISDefFinChrge, decISDefIns = @decISDefIns, decISDefDep = @decISDefDep, strInstallSaleFC = @strInstallSaleFC, decArrPenalty = @decArrPenalty WHERE strCustCategory = @strOld",
-                    new { strNew = customerCategoriesEntity.CustCategory, strDesc = customerCategoriesEntity.Description, bitInactive = customerCategoriesEntity.Inactive, bitIsHP = customerCategoriesEntity.IsHP, decISDefFinChrge = customerCategoriesEntity.ISDefFinChrge, decISDefIns = customerCategoriesEntity.ISDefIns, decISDefDep = customerCategoriesEntity.ISDefDep, strInstallSaleFC = customerCategoriesEntity.InstallSaleFC, decArrPenalty = customerCategoriesEntity.ArrPenalty, strOld = old });
+                db.Execute("UPDATE tblCustomerCat SET strCustCategory = @strNew, strDesc = @strDesc, bitInactive = @bitInactive, bitIsHP = @bitIsHP, decISDefFinChrge = @decISDefFinChrge, decISDefIns = @decISDefIns, decISDefDep = @decISDefDep, strInstallSaleFC = @strInstallSaleFC, strInstallSaleTaxCode = @strInstallSaleTaxCode, decArrPenalty = @decArrPenalty WHERE strCustCategory = @strOld",
+                    new { strNew = customerCategoriesEntity.CustCategory, strDesc = customerCategoriesEntity.Description, bitInactive = customerCategoriesEntity.Inactive, bitIsHP = customerCategoriesEntity.IsHP, decISDefFinChrge = customerCategoriesEntity.ISDefFinChrge, decISDefIns = customerCategoriesEntity.ISDefIns, decISDefDep = customerCategoriesEntity.ISDefDep, strInstallSaleFC = customerCategoriesEntity.InstallSaleFC, strInstallSaleTaxCode = customerCategoriesEntity.InstallSaleTaxCode, decArrPenalty = customerCategoriesEntity.ArrPenalty, strOld = old });
                 if (old != customerCategoriesEntity.CustCategory)
                 {
                     db.Execute("UPDATE tblCustomers SET strCustCategory = @strNew WHERE strCustCategory = @strOld", new { strNew = customerCategoriesEntity.CustCategory, strOld = old });

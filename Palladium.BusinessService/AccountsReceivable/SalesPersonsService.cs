@@ -13,7 +13,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// </summary>
     public class SalesPersonsService : ServiceBase
     {
-        private const string Map = "uID=,bitIsWorkshopTechnician=IsWorkshopTechnician,bitGrossProfit=IsGrossProfit,bitPaidInvoices=IsPaidInvoices,imgPicture=Picture";
+        private const string Map = "uID=ID,bitIsWorkshopTechnician=IsWorkshopTechnician,bitGrossProfit=IsGrossProfit,bitPaidInvoices=IsPaidInvoices,imgPicture=Picture";
 
         public IEnumerable<SalesPersonEntity> GetSalesPersonList(bool IsActive)
         {
@@ -66,8 +66,11 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         private static void Write(Db db, SalesPersonEntity person, SalesPersonsTEntity targets, IEnumerable<CustomSalesPersonFEntity> files, IEnumerable<SalesPersonsCommissionEntity> scale)
         {
-            db.Upsert("tblSalesPersons", "strSalesName", person, Map);
             var key = new { SQName = person.SalesName };
+            // The person keeps the uID the commission scale hangs on (a new one gets one here).
+            if (person.ID == Guid.Empty)
+                person.ID = db.Scalar<Guid?>("SELECT uID FROM tblSalesPersons WHERE strSalesName = @SQName", key) ?? Guid.NewGuid();
+            db.Upsert("tblSalesPersons", "strSalesName", person, Map);
             db.Execute("DELETE FROM tblSalesPersonsT WHERE strSalesName = @SQName", key);
             if (targets != null)
             {
@@ -78,13 +81,12 @@ namespace Palladium.BusinessService.AccountsReceivable
             foreach (var file in files ?? Enumerable.Empty<CustomSalesPersonFEntity>())
                 db.Execute("INSERT INTO tblSalesPersonsF (strSalesName, strFileName, dteModified, intSize, strUserName, bitEnc, imgFile) VALUES (@SQName, @SQFile, @SQModified, @SQSize, @SQUser, @SQEnc, @SQData)",
                     new { SQName = person.SalesName, SQFile = file.FileName, SQModified = file.Modified ?? DateTime.Now, SQSize = file.Size, SQUser = file.UserName, SQEnc = file.Enc, SQData = file.ImageFile });
-            Guid id = db.Scalar<Guid?>("SELECT uID FROM tblSalesPersons WHERE strSalesName = @SQName", key) ?? Guid.NewGuid();
-            db.Execute("UPDATE tblSalesPersons SET uID = @SQID WHERE strSalesName = @SQName AND uID IS NULL", new { SQID = id, SQName = person.SalesName });
+            Guid id = person.ID;
             db.Execute("DELETE FROM tblSalesPersonsCommission WHERE uID = @SQID", new { SQID = id });
             int line = 0;
             foreach (var band in scale ?? Enumerable.Empty<SalesPersonsCommissionEntity>())
                 db.Execute("INSERT INTO tblSalesPersonsCommission (uID, intLineNo, strValueFrom, strValueTo, decDiscPerc) VALUES (@SQID, @SQLine, @SQFrom, @SQTo, @SQPerc)",
-                    new { SQID = id, SQLine = ++line, SQFrom = band.ValueFrom, SQTo = band.ValueTo, SQPerc = band.DiscPerc });
+                    new { SQID = id, SQLine = ++line, SQFrom = band.ValueFrom.ToString(System.Globalization.CultureInfo.InvariantCulture), SQTo = band.ValueTo == 0 ? "" : band.ValueTo.ToString(System.Globalization.CultureInfo.InvariantCulture), SQPerc = band.DiscPerc });
         }
 
         private static void Rename(Db db, string oldName, string newName)
@@ -133,7 +135,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public IEnumerable<SalesPersonsCommissionEntity> GetCommissionTargets(Guid ID)
         {
-            return Query<SalesPersonsCommissionEntity>("SELECT uID AS UID, intLineNo AS [LineNo], strValueFrom AS ValueFrom, strValueTo AS ValueTo, strValueFrom AS OldValueFrom, strValueTo AS OldValueTo, decDiscPerc AS DiscPerc FROM tblSalesPersonsCommission WHERE uID = @SQID ORDER BY intLineNo", new { SQID = ID });
+            return Query<SalesPersonsCommissionEntity>("SELECT uID AS UID, intLineNo AS [LineNo], NULLIF(strValueFrom, '') AS ValueFrom, NULLIF(strValueTo, '') AS ValueTo, NULLIF(strValueFrom, '') AS OldValueFrom, NULLIF(strValueTo, '') AS OldValueTo, decDiscPerc AS DiscPerc FROM tblSalesPersonsCommission WHERE uID = @SQID ORDER BY intLineNo", new { SQID = ID });
         }
 
         public bool GetARSalesPersonLevel() => Scalar<bool>("SELECT TOP 1 ISNULL(bitARSalesPersonLevel, 0) FROM tblCoOpts");

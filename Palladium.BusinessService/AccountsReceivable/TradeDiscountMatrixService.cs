@@ -62,12 +62,12 @@ namespace Palladium.BusinessService.AccountsReceivable
                     db.Execute("DELETE FROM tblTradeDiscMatrixTypesDT WHERE uidMatrixID = @SQID", new { SQID = period.MatrixID });
                     foreach (var line in matrix.MatrixTypesDT ?? new List<TradeDiscountMatrixTypeDTEntity>())
                         db.Execute("INSERT INTO tblTradeDiscMatrixTypesDT (decValueFROM, decValueTo, decDiscPerc, uidMatrixID, strPartNumber, intType, intLineNo) VALUES (@decValueFROM, @decValueTo, @decDiscPerc, @uidMatrixID, @strPartNumber, @intType, @intLineNo)",
-                            new { decValueFROM = Number(line.ValueFrom), decValueTo = Number(line.ValueTo), decDiscPerc = line.DiscPerc, uidMatrixID = period.MatrixID, strPartNumber = line.PartNumber, intType = line.Type, intLineNo = line.LineNo });
+                            new { decValueFROM = line.ValueFrom, decValueTo = line.ValueTo, decDiscPerc = line.DiscPerc, uidMatrixID = period.MatrixID, strPartNumber = line.PartNumber, intType = line.Type, intLineNo = line.LineNo });
                 }
                 foreach (var change in matrix.Tracking ?? new List<TradeDiscTrackingEntity>())
                     db.Execute("INSERT INTO tblTradeDiscTracking (lngTrackID, strMatrixType, dteUpdatedDate, strUserName, intType, decDiscValueFrom, decDiscValueTo, decValueFrom, decValueTo, uidMatrixID) " +
                         "SELECT ISNULL(MAX(lngTrackID), 0) + 1, @strMatrixType, @dteUpdatedDate, @strUserName, @intType, @decDiscValueFrom, @decDiscValueTo, @decValueFrom, @decValueTo, @uidMatrixID FROM tblTradeDiscTracking",
-                        new { strMatrixType = matrix.MatrixType, dteUpdatedDate = change.UpdatedDate, strUserName = change.UserName, intType = change.Type, decDiscValueFrom = change.DiscValueFrom, decDiscValueTo = change.DiscValueTo, decValueFrom = Number(change.ValueFrom), decValueTo = Number(change.ValueTo), uidMatrixID = change.MatrixID });
+                        new { strMatrixType = matrix.MatrixType, dteUpdatedDate = change.UpdatedDate, strUserName = change.UserName, intType = change.Type, decDiscValueFrom = change.DiscValueFrom, decDiscValueTo = change.DiscValueTo, decValueFrom = change.ValueFrom, decValueTo = change.ValueTo, uidMatrixID = change.MatrixID });
                 db.Commit();
             }
             return Success;
@@ -75,7 +75,6 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public string EditTradeDiscountMatrix(TradeDiscountMatrixEntity tradeDiscountMatrixEntity) => AddTradeDiscountMatrix(tradeDiscountMatrixEntity, false);
 
-        private static decimal Number(string value) => decimal.TryParse(value, NumberStyles.Any, CultureInfo.InvariantCulture, out decimal number) ? number : 0m;
 
         /// <summary>Removes the matrix with its periods, their lines and its tracked changes; its customers keep no matrix.</summary>
         public string DeleteTradeDiscountMatrix(string MatrixType)

@@ -93,7 +93,7 @@ namespace Palladium.BusinessService.FixedAssets
 
         public AssetEntity AssetSelect(string assetCode) => Single<AssetEntity>("prAssets_Select", new { strAssetCode = assetCode });
 
-        /// <summary>Adds the images (sent as base64 text) to their assets.</summary>
+        /// <summary>Adds the images to their assets.</summary>
         public string AssetImgSave(List<AssetImgEntity> assetImg)
         {
             using (var db = Open(true))
@@ -104,8 +104,8 @@ namespace Palladium.BusinessService.FixedAssets
                     {
                         Image_ID = image.Image_ID == 0 ? (int?)null : image.Image_ID,
                         strAssetCode = image.AssetCode,
-                        imgData = string.IsNullOrEmpty(image.imgData) ? null : Convert.FromBase64String(image.imgData),
-                        bitDefaultImage = image.DefaultImage != 0
+                        imgData = image.imgData,
+                        bitDefaultImage = image.DefaultImage
                     });
                 }
                 db.Commit();

@@ -32,5 +32,42 @@ namespace Palladium.BusinessService.HelperService
                 return client.UploadString(link.KenyaConnectionURL.TrimEnd('/') + "/branches/saveBrancheUsers", Newtonsoft.Json.JsonConvert.SerializeObject(request));
             }
         }
+
+        /// <summary>
+        /// Registers a customer of the branch with eTIMS: the request goes as JSON to the branch-customers
+        /// call under the configured connection URL; the answer's resultCd "000" means accepted.
+        /// </summary>
+        public Palladium.Entities.CommonEntity.KenyaSendCustomerResponseEntity KenyaSendCustomerDetails(KenyaSendCustomerRequestEntity request)
+        {
+            var link = Single<EFDRegisterConfigKenyaEntity>("SELECT TOP 1 strKenyaConnectionURL AS KenyaConnectionURL, strKenyaInvoicePIN AS KenyaInvoicePIN, strKenyaBranchId AS KenyaBranchId, strKenyaBasicAuthKey AS KenyaBasicAuthKey FROM tblEFDRegisterConfigKenya");
+            using (var client = new System.Net.WebClient())
+            {
+                client.Headers["Content-Type"] = "application/json";
+                client.Headers["tin"] = link.KenyaInvoicePIN;
+                client.Headers["bhfId"] = link.KenyaBranchId;
+                client.Headers["cmcKey"] = link.KenyaBasicAuthKey;
+                return Newtonsoft.Json.JsonConvert.DeserializeObject<Palladium.Entities.CommonEntity.KenyaSendCustomerResponseEntity>(client.UploadString(link.KenyaConnectionURL.TrimEnd('/') + "/branches/saveBrancheCustomers", Newtonsoft.Json.JsonConvert.SerializeObject(request)));
+            }
+        }
+
+        /// <summary>
+        /// The purchases (suppliers' sales to the company) eTIMS received since lastRequestDate
+        /// (yyyyMMddHHmmss); null when eTIMS answers with no data (any result code but "000").
+        /// </summary>
+        public Palladium.Entities.AccountsPayable.PurchasesData KenyaReportGetPurchasesDetails(string lastRequestDate)
+        {
+            var link = Single<EFDRegisterConfigKenyaEntity>("SELECT TOP 1 strKenyaConnectionURL AS KenyaConnectionURL, strKenyaInvoicePIN AS KenyaInvoicePIN, strKenyaBranchId AS KenyaBranchId, strKenyaBasicAuthKey AS KenyaBasicAuthKey FROM tblEFDRegisterConfigKenya");
+            using (var client = new System.Net.WebClient())
+            {
+                client.Headers["Content-Type"] = "application/json";
+                client.Headers["tin"] = link.KenyaInvoicePIN;
+                client.Headers["bhfId"] = link.KenyaBranchId;
+                client.Headers["cmcKey"] = link.KenyaBasicAuthKey;
+                var answer = Newtonsoft.Json.Linq.JObject.Parse(client.UploadString(link.KenyaConnectionURL.TrimEnd('/') + "/trnsPurchase/selectTrnsPurchaseSales", Newtonsoft.Json.JsonConvert.SerializeObject(new { lastReqDt = lastRequestDate })));
+                if ((string)answer["resultCd"] != "000" || answer["data"] == null)
+                    return null;
+                return answer["data"].ToObject<Palladium.Entities.AccountsPayable.PurchasesData>();
+            }
+        }
     }
 }

@@ -103,6 +103,9 @@ namespace Palladium.BusinessService.PointOfSale
 
         public IEnumerable<string> GetInventoryItemCodes() => Values<string>("SELECT strPartNumber FROM tblInv WHERE ISNULL(bitInactive, 0) = 0 ORDER BY strPartNumber");
 
+        /// <summary>The active items with their descriptions, for the POS item lookup.</summary>
+        public IEnumerable<InvEntity> GetAllItemMasters() => Query<InvEntity>("SELECT strPartNumber AS PartNumber, strDesc AS [Desc] FROM tblInv WHERE ISNULL(bitInactive, 0) = 0 ORDER BY strPartNumber");
+
         public IEnumerable<SalesPersonEntity> GetSalesPersonList() => Query<SalesPersonEntity>("SELECT strSalesName AS SalesName, ISNULL(bitInactive, 0) AS Inactive, ISNULL(bitIsWorkshopTechnician, 0) AS IsWorkshopTechnician, decYTDSales AS YTDSales FROM tblSalesPersons ORDER BY strSalesName");
 
         public DefaultNoteOptionPosEntity GetDefaultNotesOptions() => Single<DefaultNoteOptionPosEntity>("SELECT TOP 1 * FROM tblCoOpts");
@@ -208,7 +211,7 @@ namespace Palladium.BusinessService.PointOfSale
             return Single<RePrintLastInvoiceEntity>("SELECT TOP 1 strInvDocID AS DocNumber, strCustName AS CustomerName, decTotal AS Total FROM tblInvoiceDoc WHERE @SQDoc = '' OR strInvDocID = @SQDoc ORDER BY dteSystemDate DESC", new { SQDoc = docNumber ?? "" });
         }
 
-        public InvEntity GetInvTypeForBOM(string partNumber, string location) => Single<InvEntity>("SELECT strPartNumber AS PartNumber, strDesc AS [Desc], intType AS Type, ISNULL(bitUseBOM, 0) AS IsUseBOM, @SQLoc AS Location FROM tblInv WHERE strPartNumber = @SQPart", new { SQPart = partNumber, SQLoc = location });
+        public InvEntity GetInvTypeForBOM(string partNumber, string location) => Single<InvEntity>("SELECT strPartNumber AS PartNumber, strDesc AS [Desc], intType AS Type, ISNULL(bitUseBOM, 0) AS IsUseBOM, ISNULL(bitAutoBuild, 0) AS AutoBuild, ISNULL(bitAllowAdjustKitCompOnDoc, 0) AS IsAllowAdjustKitCompOnDoc, @SQLoc AS Location FROM tblInv WHERE strPartNumber = @SQPart", new { SQPart = partNumber, SQLoc = location });
 
         public bool IsInActiveLocation(string partNumber, string location) => Scalar<int>("SELECT COUNT(*) FROM tblInvExt WHERE strPartNumber = @SQPart AND strLocName = @SQLoc AND ISNULL(bitInactive, 0) = 1", new { SQPart = partNumber, SQLoc = location }) > 0;
 

@@ -21,7 +21,7 @@ namespace Palladium.BusinessService.PointOfSale
     {
         private const int Closed = 3;
         private const string DrawerColumns = "D.strDrawerName AS DrawerName, D.uidCenterID AS CenterID, D.intDept AS Dept, CAST(D.intAccReceipt AS nvarchar(50)) AS AccReceipt, D.strPEDId AS PEDID, D.strDrawerGroup AS DrawerGroup, " +
-            "D.strCustName AS CustName, D.strLocName AS LocName, ISNULL(D.decPettyCash, 0) AS PettyCash, D.intOverShortAcct AS OverShort, D.intOfflineTerminalId AS OfflineTerminalId";
+            "D.strCustName AS CustName, D.strLocName AS LocName, D.intPettyCashAcct AS PettyCash, D.intOverShortAcct AS OverShort, D.intOfflineTerminalId AS OfflineTerminalId";
 
         public POSDrawersService()
         {
@@ -73,7 +73,7 @@ namespace Palladium.BusinessService.PointOfSale
 
         private static void WriteDrawer(Db db, POSDrawerEntity drawer)
         {
-            db.Execute("UPDATE tblPOSDr SET uidCenterID = @SQCenter, intDept = @SQDept, intAccReceipt = @SQReceipt, strPEDId = @SQPED, strDrawerGroup = @SQGroup, strCustName = @SQCust, strLocName = @SQLoc, decPettyCash = @SQPetty, intOverShortAcct = @SQOverShort, intOfflineTerminalId = @SQTerminal WHERE strDrawerName = @SQDrawer",
+            db.Execute("UPDATE tblPOSDr SET uidCenterID = @SQCenter, intDept = @SQDept, intAccReceipt = @SQReceipt, strPEDId = @SQPED, strDrawerGroup = @SQGroup, strCustName = @SQCust, strLocName = @SQLoc, intPettyCashAcct = @SQPetty, intOverShortAcct = @SQOverShort, intOfflineTerminalId = @SQTerminal WHERE strDrawerName = @SQDrawer",
                 new { SQCenter = drawer.CenterID == Guid.Empty ? (Guid?)null : drawer.CenterID, SQDept = drawer.Dept, SQReceipt = int.TryParse(drawer.AccReceipt, out int r) ? r : (int?)null, SQPED = drawer.PEDID, SQGroup = drawer.DrawerGroup, SQCust = drawer.CustName, SQLoc = drawer.LocName,
                     SQPetty = drawer.PettyCash, SQOverShort = drawer.OverShort, SQTerminal = drawer.OfflineTerminalId, SQDrawer = drawer.DrawerName });
             db.Execute("DELETE FROM tblPOSDrTenderTypes WHERE strDrawerName = @SQDrawer", new { SQDrawer = drawer.DrawerName });

@@ -70,7 +70,7 @@ namespace Palladium.BusinessService
                 {
                     line.LineNo = line.LineNo != 0 ? line.LineNo : ++number;
                     number = Math.Max(number, line.LineNo);
-                    long bin = long.TryParse(line.BinId, out long b) ? b : 0;
+                    long bin = long.TryParse(Convert.ToString((object)line.BinId), out long b) ? b : 0;
                     decimal value = 0;
                     if (line.PostQty > 0 && !helper.PL_NonIntegratedStock)
                     {

@@ -320,6 +320,8 @@ namespace Palladium.Common.Enums
         ARPOSTransNonAccounting = 50,
         [Description("Quotation")]
         Quotation = 51,
+        [Description("SALESORDER")]
+        SALESORDER = 52,
     }
 
     public enum AccountNumberFormat
@@ -1893,7 +1895,7 @@ namespace Palladium.Common.Enums
     {
         Lot = 0,
         Serial = 1,
-        isSerial = 2,
+        isSerial = 1,
     }
 
     public enum ShipmentType

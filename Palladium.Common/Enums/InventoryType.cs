@@ -14,6 +14,11 @@ namespace Palladium.Common.Enums
         SerialNumber = 3,
         Asset = 6,
         [Description("Excl. Item BOM")]
-        ExIncItemBom = 7
+        ExIncItemBom = 7,
+        // the tblInv.intType codes the quotation screen compares its lines with
+        ASSEMBLY = 2,
+        SERVICE = 4,
+        STANDARD = 4,
+        BUYOUT = 11
     }
 }

@@ -245,6 +245,8 @@ namespace Palladium.Common.Helpers
                 case WSTransactionType.Process:
                 case WSTransactionType.ProcessJob:
                     prefix = sales.PJBNumber; next = sales.NextProcessJobNumber; break;
+                case WSTransactionType.TRAN_TYPE_IR:
+                    prefix = sales.IRNumber; next = sales.NextRequisitionNumber; break;
                 default:
                     prefix = sales.IJBNumber; next = sales.NextInvoiceJobNumber; break;
             }
@@ -331,7 +333,7 @@ namespace Palladium.Common.Helpers
         }
 
         /// <summary>The binary-serialized form of an object (tax lines are stored this way); null gives null.</summary>
-        public static byte[] ObjectToByteArray(object value)
+        public static byte[] ObjectToByteArray(this object value)
         {
             if (value == null)
                 return null;
@@ -392,7 +394,7 @@ namespace Palladium.Common.Helpers
         }
 
         /// <summary>A table with a column per public property of T and a row per item.</summary>
-        public static DataTable ToDataTable<T>(IEnumerable<T> items)
+        public static DataTable ToDataTable<T>(this IEnumerable<T> items)
         {
             var table = new DataTable(typeof(T).Name);
             var properties = typeof(T).GetProperties(BindingFlags.Public | BindingFlags.Instance).Where(p => p.CanRead && p.GetIndexParameters().Length == 0).ToList();
@@ -453,6 +455,13 @@ namespace Palladium.Common.Helpers
         {
             string fileName = BrowseExcelFile();
             return string.IsNullOrEmpty(fileName) ? null : ExportExcelToDataTable(fileName, true);
+        }
+
+        /// <summary>Asks for an Excel file and reads its first sheet, the first row as column names or (false) as data; cancel gives null.</summary>
+        public static DataTable GetDataTableFromExcel(bool hasHeaderRow)
+        {
+            string fileName = BrowseExcelFile();
+            return string.IsNullOrEmpty(fileName) ? null : ExportExcelToDataTable(fileName, hasHeaderRow);
         }
 
         /// <summary>Reads the first sheet of an Excel file, or a delimited text file when <paramref name="isExcel"/> is false.</summary>

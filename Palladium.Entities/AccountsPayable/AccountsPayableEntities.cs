@@ -27,10 +27,53 @@ using Palladium.Entities.YodleeEntities;
 
 namespace Palladium.Entities.AccountsPayable
 {
+    /// <summary>The purchases eTIMS holds for the company: the sales its suppliers reported to it.</summary>
     public partial class PurchasesData : BaseEntity
     {
-        private string _saleList;
-        public string saleList { get => _saleList; set => Set(ref _saleList, value); }
+        private List<PurchasesSaleEntity> _saleList;
+        public List<PurchasesSaleEntity> saleList { get => _saleList; set => Set(ref _saleList, value); }
+    }
+
+    /// <summary>One supplier invoice as eTIMS reports it (its JSON names).</summary>
+    public partial class PurchasesSaleEntity : BaseEntity
+    {
+        public string spplrTin { get; set; }
+        public string spplrNm { get; set; }
+        public string spplrBhfId { get; set; }
+        public long spplrInvcNo { get; set; }
+        public string rcptTyCd { get; set; }
+        public string pmtTyCd { get; set; }
+        public string cfmDt { get; set; }
+        public string salesDt { get; set; }
+        public string stockRlsDt { get; set; }
+        public int totItemCnt { get; set; }
+        public decimal totTaxblAmt { get; set; }
+        public decimal totTaxAmt { get; set; }
+        public decimal totAmt { get; set; }
+        public string remark { get; set; }
+        public List<PurchasesSaleItemEntity> itemList { get; set; }
+    }
+
+    /// <summary>One line of a supplier invoice as eTIMS reports it.</summary>
+    public partial class PurchasesSaleItemEntity : BaseEntity
+    {
+        public int itemSeq { get; set; }
+        public string itemCd { get; set; }
+        public string itemClsCd { get; set; }
+        public string itemNm { get; set; }
+        public string bcd { get; set; }
+        public string pkgUnitCd { get; set; }
+        public decimal pkg { get; set; }
+        public string qtyUnitCd { get; set; }
+        public decimal qty { get; set; }
+        public decimal prc { get; set; }
+        public decimal splyAmt { get; set; }
+        public decimal dcRt { get; set; }
+        public decimal dcAmt { get; set; }
+        public string taxTyCd { get; set; }
+        public decimal taxblAmt { get; set; }
+        public decimal taxAmt { get; set; }
+        public decimal totAmt { get; set; }
     }
 
     public partial class RptETIMSPurchasesSummaryEntity : BaseEntity

@@ -49,14 +49,14 @@ namespace Palladium.Entities.AccountsReceivable
         public string StockUnit { get => _stockUnit; set => Set(ref _stockUnit, value); }
         private int _type;
         public int Type { get => _type; set => Set(ref _type, value); }
-        private string _displayPriceEaInc;
-        public string DisplayPriceEaInc { get => _displayPriceEaInc; set => Set(ref _displayPriceEaInc, value); }
+        private decimal _displayPriceEaInc;
+        public decimal DisplayPriceEaInc { get => _displayPriceEaInc; set => Set(ref _displayPriceEaInc, value); }
     }
 
     public partial class EmailsBatchEntity : BaseEntity
     {
-        private string _attachments;
-        public string Attachments { get => _attachments; set => Set(ref _attachments, value); }
+        private List<string> _attachments;
+        public List<string> Attachments { get => _attachments; set => Set(ref _attachments, value); }
         private string _customer;
         public string Customer { get => _customer; set => Set(ref _customer, value); }
     }

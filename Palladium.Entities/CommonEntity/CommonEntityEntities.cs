@@ -117,8 +117,8 @@ namespace Palladium.Entities.CommonEntity
     {
         private bool _isZambiaCustomerVATRequired;
         public bool IsZambiaCustomerVATRequired { get => _isZambiaCustomerVATRequired; set => Set(ref _isZambiaCustomerVATRequired, value); }
-        private decimal _zambiaCustomerVATLength;
-        public decimal ZambiaCustomerVATLength { get => _zambiaCustomerVATLength; set => Set(ref _zambiaCustomerVATLength, value); }
+        private int _zambiaCustomerVATLength;
+        public int ZambiaCustomerVATLength { get => _zambiaCustomerVATLength; set => Set(ref _zambiaCustomerVATLength, value); }
     }
 
     public partial class EFTTransactionDetailsEntity : BaseEntity
@@ -201,8 +201,8 @@ namespace Palladium.Entities.CommonEntity
         public string DocNumber { get => _docNumber; set => Set(ref _docNumber, value); }
         private decimal _docAmount;
         public decimal DocAmount { get => _docAmount; set => Set(ref _docAmount, value); }
-        private string _intDays;
-        public string IntDays { get => _intDays; set => Set(ref _intDays, value); }
+        private int _intDays;
+        public int IntDays { get => _intDays; set => Set(ref _intDays, value); }
         private DateTime _runDate;
         public DateTime RunDate { get => _runDate; set => Set(ref _runDate, value); }
     }

@@ -39,14 +39,14 @@ namespace Palladium.Entities.ControlPanel
         public string LoadSuccess { get => _loadSuccess; set => Set(ref _loadSuccess, value); }
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -99,14 +99,14 @@ namespace Palladium.Entities.ControlPanel
         public string LoadSuccess { get => _loadSuccess; set => Set(ref _loadSuccess, value); }
         private decimal _period1;
         public decimal Period1 { get => _period1; set => Set(ref _period1, value); }
-        private string _period2;
-        public string Period2 { get => _period2; set => Set(ref _period2, value); }
-        private string _period3;
-        public string Period3 { get => _period3; set => Set(ref _period3, value); }
-        private string _period4;
-        public string Period4 { get => _period4; set => Set(ref _period4, value); }
-        private string _period5;
-        public string Period5 { get => _period5; set => Set(ref _period5, value); }
+        private decimal _period2;
+        public decimal Period2 { get => _period2; set => Set(ref _period2, value); }
+        private decimal _period3;
+        public decimal Period3 { get => _period3; set => Set(ref _period3, value); }
+        private decimal _period4;
+        public decimal Period4 { get => _period4; set => Set(ref _period4, value); }
+        private decimal _period5;
+        public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _period6;
         public decimal Period6 { get => _period6; set => Set(ref _period6, value); }
         private decimal _period7;
@@ -141,8 +141,8 @@ namespace Palladium.Entities.ControlPanel
     {
         private string _transferNotDoneVisibility;
         public string TransferNotDoneVisibility { get => _transferNotDoneVisibility; set => Set(ref _transferNotDoneVisibility, value); }
-        private string _totalLineCount;
-        public string TotalLineCount { get => _totalLineCount; set => Set(ref _totalLineCount, value); }
+        private int _totalLineCount;
+        public int TotalLineCount { get => _totalLineCount; set => Set(ref _totalLineCount, value); }
     }
 
     public partial class PastelConvOpenItemsEntity : BaseEntity

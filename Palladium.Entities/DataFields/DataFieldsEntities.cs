@@ -55,20 +55,20 @@ namespace Palladium.Entities.DataFields
         public string CustomerName { get => _customerName; set => Set(ref _customerName, value); }
         private string _itemBarcode;
         public string ItemBarcode { get => _itemBarcode; set => Set(ref _itemBarcode, value); }
-        private decimal _importPrice;
-        public decimal ImportPrice { get => _importPrice; set => Set(ref _importPrice, value); }
-        private decimal _quantity;
-        public decimal Quantity { get => _quantity; set => Set(ref _quantity, value); }
-        private string _pONumber;
-        public string PONumber { get => _pONumber; set => Set(ref _pONumber, value); }
-        private decimal _systemPrice;
-        public decimal SystemPrice { get => _systemPrice; set => Set(ref _systemPrice, value); }
+        private double _importPrice;
+        public double ImportPrice { get => _importPrice; set => Set(ref _importPrice, value); }
+        private double _quantity;
+        public double Quantity { get => _quantity; set => Set(ref _quantity, value); }
+        private long _pONumber;
+        public long PONumber { get => _pONumber; set => Set(ref _pONumber, value); }
+        private double _systemPrice;
+        public double SystemPrice { get => _systemPrice; set => Set(ref _systemPrice, value); }
         private string _itemDescription;
         public string ItemDescription { get => _itemDescription; set => Set(ref _itemDescription, value); }
-        private decimal _importTotal;
-        public decimal ImportTotal { get => _importTotal; set => Set(ref _importTotal, value); }
-        private decimal _importDiscount;
-        public decimal ImportDiscount { get => _importDiscount; set => Set(ref _importDiscount, value); }
+        private double _importTotal;
+        public double ImportTotal { get => _importTotal; set => Set(ref _importTotal, value); }
+        private double _importDiscount;
+        public double ImportDiscount { get => _importDiscount; set => Set(ref _importDiscount, value); }
         private string _storeNumber;
         public string StoreNumber { get => _storeNumber; set => Set(ref _storeNumber, value); }
         private string _eDI;
@@ -83,7 +83,7 @@ namespace Palladium.Entities.DataFields
         public string StoreDescription { get => _storeDescription; set => Set(ref _storeDescription, value); }
         private string _customerGLN;
         public string CustomerGLN { get => _customerGLN; set => Set(ref _customerGLN, value); }
-        private decimal _systemTotal;
-        public decimal SystemTotal { get => _systemTotal; set => Set(ref _systemTotal, value); }
+        private double _systemTotal;
+        public double SystemTotal { get => _systemTotal; set => Set(ref _systemTotal, value); }
     }
 }

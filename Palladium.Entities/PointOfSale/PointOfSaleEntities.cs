@@ -387,8 +387,8 @@ namespace Palladium.Entities.PointOfSale
         public string LocName { get => _locName; set => Set(ref _locName, value); }
         private string _drawerName;
         public string DrawerName { get => _drawerName; set => Set(ref _drawerName, value); }
-        private decimal _pettyCash;
-        public decimal PettyCash { get => _pettyCash; set => Set(ref _pettyCash, value); }
+        private string _pettyCash;
+        public string PettyCash { get => _pettyCash; set => Set(ref _pettyCash, value); }
         private string _overShort;
         public string OverShort { get => _overShort; set => Set(ref _overShort, value); }
         private string _accReceipt;

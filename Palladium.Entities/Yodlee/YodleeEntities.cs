@@ -35,8 +35,8 @@ namespace Palladium.Entities.Yodlee
         public string ProviderAccountId { get => _providerAccountId; set => Set(ref _providerAccountId, value); }
         private string _accountId;
         public string AccountId { get => _accountId; set => Set(ref _accountId, value); }
-        private long _id;
-        public long Id { get => _id; set => Set(ref _id, value); }
+        private int _id;
+        public int Id { get => _id; set => Set(ref _id, value); }
         private string _accountNumber;
         public string AccountNumber { get => _accountNumber; set => Set(ref _accountNumber, value); }
         private bool _inactiveAccount;
@@ -97,6 +97,10 @@ namespace Palladium.Entities.Yodlee
 
     public partial class TransactionTypeEntity : BaseEntity
     {
+        private byte _id;
+        public byte Id { get => _id; set => Set(ref _id, value); }
+        private string _name;
+        public string Name { get => _name; set => Set(ref _name, value); }
     }
 
     public enum YodleeDatasetAdditionalStatuses

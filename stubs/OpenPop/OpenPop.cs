@@ -37,6 +37,11 @@ namespace OpenPop.Pop3
             }
             catch (AuthenticationException e)
             {
+                // RFC 2449 response codes: the mailbox is in use, or logins come too often.
+                if (e.Message.Contains("[IN-USE]"))
+                    throw new Exceptions.PopServerLockedException(e);
+                if (e.Message.Contains("[LOGIN-DELAY]"))
+                    throw new Exceptions.LoginDelayException(e);
                 throw new Exceptions.InvalidLoginException(e);
             }
         }
@@ -70,6 +75,16 @@ namespace OpenPop.Pop3.Exceptions
     public class PopServerNotFoundException : PopClientException
     {
         public PopServerNotFoundException(string message, Exception inner) : base(message, inner) { }
+    }
+
+    public class PopServerLockedException : PopClientException
+    {
+        public PopServerLockedException(Exception inner) : base("The mailbox is locked by another session", inner) { }
+    }
+
+    public class LoginDelayException : PopClientException
+    {
+        public LoginDelayException(Exception inner) : base("The server asks for a delay between logins", inner) { }
     }
 }
 

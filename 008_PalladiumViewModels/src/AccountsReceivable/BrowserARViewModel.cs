@@ -1282,7 +1282,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 GetConnection();
                 // Sales tax codes are loaded here. RefreshOrders reads them later to decide
                 // whether to show the tax code column.
-                _taxCodes = new clTaxCodes(modTxFunctions.PL_TaxType.SALES, ref connect);
+                _taxCodes = new clTaxCodes(modTxFunctions.PL_TaxType.Sales, ref connect);
 
                 var options = await _browserARDB.GetCompanyOptions();
                 if (options != null)

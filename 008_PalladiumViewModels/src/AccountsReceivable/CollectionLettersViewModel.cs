@@ -12,6 +12,7 @@ using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.ReportViewer;
 using NorreLio.Palladium.Common.Settings;
 using System;
+using ArgumentException = Palladium.Common.Helpers.ArgumentException;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.IO;

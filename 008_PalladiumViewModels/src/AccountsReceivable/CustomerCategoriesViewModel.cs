@@ -736,7 +736,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 try
                 {
-                    bool isDeleted = await _customerCategoriesDB.DeleteCategory(categoryName);
+                    string isDeleted = await _customerCategoriesDB.DeleteCategory(categoryName);
 
                     // On success, only the local row is removed, without a reload. Because
                     // AllCustomerCategory is the same instance, it also loses the row.

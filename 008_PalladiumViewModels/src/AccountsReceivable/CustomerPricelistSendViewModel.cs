@@ -10,6 +10,7 @@ using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.ReportViewer;
 using NorreLio.Palladium.Common.Settings;
 using System;
+using ArgumentException = Palladium.Common.Helpers.ArgumentException;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Data;
@@ -282,7 +283,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         // The format written here must match the "dd-MMM-yy" pattern and the
                         // separator parsed in SendNowClick.
-                        PricelistsByDate.Add(pl.StartDate.ToString("dd-MMM-yy") + " - " + pl.FinishDate.ToString("dd-MMM-yy"));
+                        PricelistsByDate.Add(pl.StartDate?.ToString("dd-MMM-yy") + " - " + pl.FinishDate?.ToString("dd-MMM-yy"));
                     }
                     // The first date range is selected automatically. If the price list has no
                     // ranges, the selection stays null and SendNowClick refuses to run.

@@ -354,7 +354,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 this.LoadingForm = false;
 
                 string DeliveryMethod = string.Empty;
-                string Parent = string.Empty;
+                Parent = string.Empty;
 
                 IEnumerable<CustomerEntity> listEntity = await this._customerDB.GetSingleCustomer(this.SelectedCustomerEntity != null ? this.SelectedCustomerEntity.CustomerName : string.Empty);
                 ObservableCollection<CustomerEntity> SingleCustomer = new ObservableCollection<CustomerEntity>

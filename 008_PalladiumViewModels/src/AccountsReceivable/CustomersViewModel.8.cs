@@ -1005,7 +1005,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         #region auto formatting EndUser/Repair
 
-        public async void PhoneNumberLostFocus()
+        public void PhoneNumberLostFocus()
         {
             if (!LoadingForm)
             {
@@ -1029,15 +1029,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         LossForcusPhone = true;
                         PhoneText = res;
-                        // raise the checkbox review Tax
-                        IsChkReview = false;
-                        // A positive timer interval defers validation through the timer, so quick
-                        // edits trigger one run. An interval of zero or less validates at once.
-                        var timerInterval = await LoadFormDB.GetTimerIntervalValue();
-                        if (timerInterval > 0)
-                            ValidationProcessTimer.ResetTimer();
-                        else
-                            ValidationProcess();
+                        ValidationProcess();
                     }
                     else
                     {
@@ -1048,7 +1040,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         }
 
-        public async void FaxNumberLostFocus()
+        public void FaxNumberLostFocus()
         {
             if (!LoadingForm)
             {
@@ -1068,13 +1060,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         LossForcusFax = true;
                         FaxText = res;
-                        // raise the checkbox review Tax
-                        IsChkReview = false;
-                        var timerInterval = await LoadFormDB.GetTimerIntervalValue();
-                        if (timerInterval > 0)
-                            ValidationProcessTimer.ResetTimer();
-                        else
-                            ValidationProcess();
+                        ValidationProcess();
                     }
                     else
                     {

@@ -37,10 +37,13 @@ namespace Palladium.ViewModels.AccountsReceivable
             get { return SelectedTenderTypesCombo != null ? SelectedTenderTypesCombo.Name : null; }
         }
 
+        /// <summary>The central (national account) customer of the customer loaded on the form, empty if none.</summary>
+        private string Parent;
+
         /// <summary>A customer linked in to a central customer takes its currencies from it.</summary>
         private bool IsLinked
         {
-            get { return !string.IsNullOrEmpty(LinkedIn); }
+            get { return !string.IsNullOrEmpty(Parent); }
         }
 
         private ObservableCollection<CustomersTEntity> _custTargetsEntities;
@@ -98,6 +101,21 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             get { return _currencyExTime; }
             set { _currencyExTime = value; RaisePropertyChanged(() => CurrencyExTime); }
+        }
+
+        /// <summary>Set while the phone (fax) lost-focus handler writes its own formatted text back.</summary>
+        private bool LossForcusPhone, LossForcusFax;
+
+        /// <summary>
+        /// The phone or fax number as the customer form formats it on leaving the box: ten digits
+        /// become "(416) 555-1234", other lengths stay as typed; "Error" for text without a digit.
+        /// </summary>
+        private string PhoneNumberFormatting(string number)
+        {
+            string digits = NorreLio.Palladium.Common.Settings.mSysFunctions.StripCharsFromNumber(number);
+            if (digits.Length == 10)
+                return "(" + digits.Substring(0, 3) + ") " + digits.Substring(3, 3) + "-" + digits.Substring(6, 4);
+            return digits.Length == 0 && !string.IsNullOrEmpty(number) ? "Error" : number;
         }
     }
 }

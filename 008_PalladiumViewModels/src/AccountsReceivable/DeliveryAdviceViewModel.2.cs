@@ -892,7 +892,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 PickerEndDate = salesDocPickerViewModel.EndDate;
                 // Conversion runs only when the picker returns true. Nothing happens when no
                 // picker handler is attached.
-                LoadDocumentForConversion(salesDocPickerViewModel.PickedDocNumber);
+                await LoadSONumber(salesDocPickerViewModel.PickedDocNumber);
             }
         }
 

@@ -207,7 +207,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                             OrderDocDADTData[i].TaxObject = Tax;
                             OrderDocDADTData[i].IsInvSerialType = OrderDocDADTData[i].IsInvSerialType ? OrderDocDADTData[i].IsInvSerialType : false;
-                            var value = OrderDocDADTData[i].TransactionFieldID ?? OrderDocDADTData[i].TransactionFieldID;
+                            var value = OrderDocDADTData[i].TransactionFieldID;
                             OrderDocDADTData[i].TransactionFieldID = OrderDocDADTData[i].TransactionFieldID;
                             // BinLocation keeps the full stored bin code. BinCode is what the grid
                             // shows.

@@ -196,9 +196,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                         var listBinFilterPerRow = _listInvBinExtRowId.Where(x => x.RowId == OrderDocDADTData.ElementAt(row).RowId).ToList();
 
                         _serialNumbersPickersViewModel = new SerialNumbersPickersViewModel(Posted, DocNumber, row, item, wh, quantity, _serialTypeData.Min, _serialTypeData.Max, _serialTypeData.Format,
-                        _serialTypeData.IsMethod, _serialTypeData.Type, _serialTypeData.IsExpiryDate, _serialTypeData.ExpiryDateAuth, TranTypeSerialNumbers.DeliveryAdvice, SONumber: SONumber,
-                        InvSS: _serialTypeData.InvSerialType, HidedProCode: _serialTypeData.DimProCode, IsAlreadyDimension: isDimension, DPSingleSN: _serialTypeData.DPSingleSN,
-                        BinId: OrderDocDADTData.ElementAt(row).BinId.ToString(), listAvailableInvBinQty: listBinFilterPerRow);
+                        _serialTypeData.IsMethod, _serialTypeData.Type, _serialTypeData.IsExpiryDate, _serialTypeData.ExpiryDateAuth, TranTypeSerialNumbers.DeliveryAdvice, poNumber: SONumber,
+                        inventorySerialType: _serialTypeData.InvSerialType, dimentionProCode: _serialTypeData.DimProCode, isDimensions: isDimension, dpSingleSN: _serialTypeData.DPSingleSN,
+                        binIds: OrderDocDADTData.ElementAt(row).BinId.ToString(), listAvailableInvBinQty: listBinFilterPerRow);
 
                         if (OrderDocDADTData.ElementAt(row).UserData == null)
                         {

@@ -490,7 +490,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     // The journal ID is looked up by document number, so the report shows the
                     // entries posted for this delivery note.
-                    int jourID = await _deliveryAdviceDB.GetJournalId(DocNumber);
+                    long jourID = await _deliveryAdviceDB.GetJournalId(DocNumber);
                     SalesFormJEReportViewModel journalReport = new SalesFormJEReportViewModel(jourID, DocDate, DocNumber);
                     _arJEReports = journalReport.arJEReports;
 

@@ -942,7 +942,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             intBillTrackingEntity = await _interestBillingDB.GetTrackingData(SelectedRunTrans.IntBillTrackID);
             if (intBillTrackingEntity != null)
             {
-                SystemDate = SystemDateMaxValue = SystemDateMinValue = intBillTrackingEntity.SystemDate;
+                SystemDate = SystemDateMaxValue = SystemDateMinValue = intBillTrackingEntity.SystemDate.GetValueOrDefault();
                 // The from-date picker follows the form's current option here, but FromDateOption
                 // is then overwritten from the stored run's Custom flag.
                 if (SelectedDateOption == "Custom Date")
@@ -1190,7 +1190,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 foreach (var oTrans in del)
                                 {
 
-                                    var transDate = oTrans.JournalDate;
+                                    var transDate = oTrans.JournalDate.GetValueOrDefault();
                                     var dueDate = oTrans.DueDate;
                                     if (dueDate < BillingDate)
                                     {
@@ -1241,7 +1241,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             intTrans = ((await _interestBillingDB.GetInterestBillingCustomerTransactions(iBRunEntity))).ToList();
                             foreach (var oTrans in intTrans)
                             {
-                                var transDate = oTrans.JournalDate;
+                                var transDate = oTrans.JournalDate.GetValueOrDefault();
                                 var dueDate = oTrans.DueDate;
                                 // Only transactions already past due on the billing date earn
                                 // interest; a due date equal to the billing date is excluded.

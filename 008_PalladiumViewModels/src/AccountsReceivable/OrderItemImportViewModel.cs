@@ -11,6 +11,7 @@ using Palladium.DataAccess.Repository;
 using Palladium.DataAccess.Repository.AccountsReceivable;
 using Palladium.Entities;
 using System;
+using ArgumentException = Palladium.Common.Helpers.ArgumentException;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Diagnostics;
@@ -777,7 +778,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // parent. The root gets ID 0 and also ParentID 0.
                     treeViewEntity.ID = TreeOutLookFoldersData.Count;
                     treeViewEntity.Node = folder.Name;
-                    treeViewEntity.ParentID = parentnode.ID;
+                    treeViewEntity.ParentID = (int)parentnode.ID;
                     TreeOutLookFoldersData.Add(treeViewEntity);
                     // Pumps pending window messages between folders so the dialog keeps repainting
                     // while a large folder tree is walked.

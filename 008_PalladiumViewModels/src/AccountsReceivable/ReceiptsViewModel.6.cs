@@ -180,7 +180,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 _isRecordInProgress = true;
                 SystemVariables.PL_NameRecord = "Record";
                 
-                FileRecord();
+                ReceiptRecord();
             }
             catch (Exception exception)
             {
@@ -672,7 +672,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         // Credit memos show their due amount unchanged. Other lines show what is
                         // left after this receipt and discount, for example 100 - (90 + 5) = 5.
-                        if (item.TransType != (int)CommonAccessDB.ARTransactionType.ARCreditMemo)
+                        if (item.TransType != (int)mEnums.PL_CustTransType.CRNOTE)
                         {
                             row["AmtOwing"] = item.DueAmountIncl - (item.ReceiptAmount + item.DiscTaken);
                         }

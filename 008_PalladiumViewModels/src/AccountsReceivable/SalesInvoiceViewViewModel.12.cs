@@ -757,7 +757,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // invoice again after another approval adds another entry to
                                 // _authorizeTrackingList.
                                 AuthorizeTrackingEntity authorizeTracking = new AuthorizeTrackingEntity();
-                                authorizeTracking.DocType = (int)DocumentType.SalesInvoice;
+                                authorizeTracking.DocType = (int)clAuthTrack.DocTypes.SALESINV;
                                 authorizeTracking.IsAdjust = IsAdjustingInv;
                                 authorizeTracking.AuthUserName = strAuthUser;
                                 authorizeTracking.UserName = CommonProperties.PL_oCurrentUser.UserName;

@@ -511,7 +511,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     }
                                 }
                             }
-                            if (lineItem.Type == (int)InventoryType.KPF)
+                            if (lineItem.Type == (int)Common.Enums.ItemType.Labour)
                             {
                                 lineItem.Cost = item.Cost;
                             }
@@ -528,7 +528,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 }
                                 else
                                 {
-                                    if (lineItem.Type == (int)InventoryType.Service)
+                                    if (lineItem.Type == (int)Common.Enums.ItemType.BTO_Parent)
                                     {
                                         replacementCost = item.AutoBuildSC;
                                     }
@@ -836,9 +836,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         }
                                     }
                                 }
-                                // Invoice KPF lines take StandardCost, while the quote branch
+                                // Invoice labour lines take StandardCost, while the quote branch
                                 // takes Cost.
-                                if (lineItem.Type == (int)InventoryType.KPF)
+                                if (lineItem.Type == (int)Common.Enums.ItemType.Labour)
                                 {
                                     lineItem.Cost = item.StandardCost;
                                 }
@@ -854,7 +854,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     }
                                     else
                                     {
-                                        if (lineItem.Type == (int)InventoryType.Service)
+                                        if (lineItem.Type == (int)Common.Enums.ItemType.BTO_Parent)
                                         {
                                             replacementCost = item.AutoBuildSC;
                                         }

@@ -105,62 +105,6 @@ namespace Palladium.ViewModels.AccountsReceivable
         #endregion NewlyAddedCODTagRows
         #endregion Command
         #endregion Delegate
-
-        #region Async
-
-        /// <summary>
-        /// Async void: exceptions here are not returned to the caller, and the caller is not made
-        /// to wait for the price lookup and refresh before going on.
-        /// </summary>
-        private async void InvItemIDChanged(string fieldName, int row)
-        {
-            string result;
-            // Change-order and credit-converted transactions keep their existing lines, so an item
-            // change does not reprice or refresh them.
-            if (this._transactionType != PL_TransactionType.ChangeOrder && this._transactionType != PL_TransactionType.CreditConverted)
-            {
-                SalesEntity rowSalesEntity = this.SalesEntities[row];
-                // Counts the characters of the quantity's text form, so a decimal point or minus
-                // sign adds to the length; past 8 the line only gets an error message and no price
-                // lookup.
-                if (rowSalesEntity.Qty.ToString().Length > 8)
-                {
-                    this._errorMessage = "Qty ကိန်း စာလုံးရေ အရမ်းကြီးနေပါတယ်.။";
-                }
-                else
-                {
-                    Task<string> invPriceTask = this.GetInvUnitPrice(rowSalesEntity.InvItemID, rowSalesEntity.InvItemUnitID, rowSalesEntity.Qty, rowSalesEntity.LocID.ToString(), string.Empty);
-                    await invPriceTask;
-                    result = invPriceTask.Result;
-                    await this.RefreshDataAfterInvItemIDChangedOp(row, result);
-                    // Runs after the row refresh so the serial list is built from the updated
-                    // line.
-                    await this.SetGCAddSerialDemoListWithRowAsync(row);
-
-                    if (SerialGrid != null && SaleType.CompareTo("ဝယ်ယူနိုင်ပါသေးသည်။") != 0)
-                    {
-                        SerialGrid.ItemsSource = serialchecklist;
-                    }
-
-                    this.SaveProgressBarVisibility = Visibility.Collapsed;
-
-                    // Row actions are enabled only once loading has finished and the row has a
-                    // non-blank item; otherwise only delete is turned off, and add and copy keep
-                    // their earlier state.
-                    if (!this.isFormLoading && (this.SalesEntities[row].InvItemID != null) && (this.SalesEntities[row].InvItemID.ToString().Trim() != String.Empty))
-                    {
-                        this.IsAddRowEnabled = true;
-                        this.IsDeleteRowEnabled = true;
-                        this.IsCopySearchRowEnabled = true;
-                    }
-                    else
-                    {
-                        this.IsDeleteRowEnabled = false;
-                    }
-                }
-            }
-        }
-        #endregion Async
         #endregion Private Objects
     }
 

@@ -34,7 +34,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// the returned totals and numbering back into the form. Any failure ends in an error
         /// dialog rather than propagating to the caller.
         /// </summary>
-        private async Task SaveDocument()
+        private async Task ProcessInvoice()
         {
             // Cleared first so an item-details view model from an earlier save is never reused for
             // this one.

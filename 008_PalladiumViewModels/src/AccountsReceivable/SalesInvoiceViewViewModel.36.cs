@@ -37,7 +37,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// parcel records. Returns false when the user cancels or a step fails. On a normal save it
         /// also returns false. It returns true only when the order was turned into a sales quote.
         /// </summary>
-        public async Task<bool> SaveChanges()
+        public async Task<bool> ProcessDocument()
         {
             // Stays null unless a courier-enabled sales order or lay-by opened the item details
             // dialog. The parcel step at the end reads the waybill and dimensions from it.

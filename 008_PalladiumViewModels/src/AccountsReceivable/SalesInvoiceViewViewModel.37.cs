@@ -79,7 +79,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// state, the invoice is processed, and the saved values are copied back onto the screen.
         /// Failures are shown in a dialog and never rethrown.
         /// </summary>
-        private async Task ConvertDeliveryAdvice()
+        private async Task ProcessInvoiceConvert()
         {
             // Cleared first so item details from an earlier conversion cannot carry into this one.
             _salesInvoiceItemDetailsViewModel = null;

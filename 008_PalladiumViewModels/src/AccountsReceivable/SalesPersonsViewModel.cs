@@ -1366,7 +1366,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     DateTime dateTime = new DateTime(item.Year, item.Month, 1);
                     XAxisValue = dateTime.ToString("MMM") + " " + Convert.ToString(item.Year).Substring(2, 2);
-                    PointsCollectionBarChart.Add(new BarChartCollection.ChartPoint(XAxisValue, item.TotalSales));
+                    PointsCollectionBarChart.Add(new ChartPoint(XAxisValue, item.TotalSales));
                 }
 
             }

@@ -865,10 +865,9 @@ namespace Palladium.ViewModels.CRM
                 // IsCalendar must be set before StartTime and EndTime. Its setter can reset both
                 // times to now, and the stored times below then overwrite that reset.
                 IsCalendar = SelectedCRMActivityActionEntity.IsCalendar;
-                // Only the time of day is stored, so it is placed on today's date. For example, a
-                // stored 14:30 shows as today at 14:30.
-                StartTime = DateTime.Now.Date.Add(SelectedCRMActivityActionEntity.StartTime);
-                EndTime = DateTime.Now.Date.Add(SelectedCRMActivityActionEntity.EndTime);
+                // The stored start and end carry their date, as the calendar shows them.
+                StartTime = SelectedCRMActivityActionEntity.StartTime;
+                EndTime = SelectedCRMActivityActionEntity.EndTime;
                 SignText = SelectedCRMActivityActionEntity.SignText;
                 // Files are fetched from the database only when the entity carries none and the
                 // action already has a positive ID, which means it has been saved before.
@@ -1181,8 +1180,8 @@ namespace Palladium.ViewModels.CRM
                 // not ticked, the entity's times keep their defaults.
                 if (IsCalendar)
                 {
-                    SelectedCRMActivityActionEntity.StartTime = StartTime.Value.TimeOfDay;
-                    SelectedCRMActivityActionEntity.EndTime = EndTime.Value.TimeOfDay;
+                    SelectedCRMActivityActionEntity.StartTime = StartTime.Value;
+                    SelectedCRMActivityActionEntity.EndTime = EndTime.Value;
                 }
                 // ClearForm leaves SelectedCRMActivityActionEntity untouched, so the built entity
                 // is still available when the close event fires.
@@ -1224,8 +1223,8 @@ namespace Palladium.ViewModels.CRM
                 SelectedCRMActivityActionEntity.IsCalendar = IsCalendar;
                 if (IsCalendar)
                 {
-                    SelectedCRMActivityActionEntity.StartTime = StartTime.Value.TimeOfDay;
-                    SelectedCRMActivityActionEntity.EndTime = EndTime.Value.TimeOfDay;
+                    SelectedCRMActivityActionEntity.StartTime = StartTime.Value;
+                    SelectedCRMActivityActionEntity.EndTime = EndTime.Value;
                 }
                 // The database is written and mail is sent only in update-DB mode. Otherwise the
                 // edited entity is just handed back to the caller.

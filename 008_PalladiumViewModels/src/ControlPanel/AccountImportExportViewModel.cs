@@ -16,7 +16,6 @@ using GalaSoft.MvvmLight.Command;
 using GalaSoft.MvvmLight.Ioc;
 using GalaSoft.MvvmLight.Messaging;
 using GalaSoft.MvvmLight.Views;
-using Palladium.BusinessService.Services.ControlPanel;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Helpers;

@@ -233,7 +233,7 @@ namespace Palladium.ViewModels.ControlPanel
             // database delete runs only for a selected row; the local remove runs either way.
             if (SelectedBinBagItem != null)
             {
-                await _companyOptionsdb.DeleteBinBag(SelectedBinBagItem.ID);
+                await _companyOptionsdb.DeleteBinBag((int)SelectedBinBagItem.ID);
             }
             BinBagEntities.Remove(SelectedBinBagItem);
             // Rebuilds the grid so a blank row is always last after a delete.

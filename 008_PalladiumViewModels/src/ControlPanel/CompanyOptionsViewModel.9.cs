@@ -140,7 +140,7 @@ namespace Palladium.ViewModels.ControlPanel
                     _minimumPRONumber = LastIDEntity.PRONumber;
                     _minimumBMNumber = LastIDEntity.BMNumber;
                     _minimumBMINumber = LastIDEntity.BMINumber;
-                    _minimumSINumber = LastIDEntity.SINumber;
+                    _minimumSINumber = Convert.ToInt64(LastIDEntity.SINumber);
                     _minimumWQNumber = LastIDEntity.WQNumber;
                     _minimumPJBNumber = LastIDEntity.PJBNumber;
                     _minimumIJBNumber = LastIDEntity.IJBNumber;

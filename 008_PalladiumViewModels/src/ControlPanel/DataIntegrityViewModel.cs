@@ -14,6 +14,7 @@ using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.Common.Shared;
 
+using NorreLio.Palladium.Common.Database;
 using NorreLio.Palladium.Common.Settings;
 using DevExpress.Data;
 
@@ -534,8 +535,8 @@ namespace Palladium.ViewModels.ControlPanel
                 }
                 InventorySummaryEntities = new ObservableCollection<InvSummaryEntity>(await _dataIntegrityDB.GetAccountSummary());
 
-                InvBal = InventorySummaryEntities.Sum(i => i.AccBal).ToString("#,##0.00");
-                InvBalOnHand = InventorySummaryEntities.Sum(i => i.InvBal).ToString("#,##0.00");
+                InvBal = InventorySummaryEntities.Sum(i => i.AccBal ?? 0).ToString("#,##0.00");
+                InvBalOnHand = InventorySummaryEntities.Sum(i => i.InvBal ?? 0).ToString("#,##0.00");
 
                 if (InventorySummaryEntities.Any())
                 {

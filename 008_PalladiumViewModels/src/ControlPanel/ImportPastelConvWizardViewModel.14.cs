@@ -478,7 +478,7 @@ namespace Palladium.ViewModels.ControlPanel
                                     invoiceDocPDTEntity.LineField12 = "";
                                     invoiceDocPDTEntity.DiscountTax = false;
                                     invoiceDocPDTEntity.PartExtendedDesc = "";
-                                    invoiceDocPDTEntity.From = false;
+                                    invoiceDocPDTEntity.From = 0;
                                     invoiceDocPDTEntity.OrdPGDocID = String.Empty;
 
                                     // Costing

@@ -13,6 +13,7 @@ using Palladium.Entities;
 using Palladium.Entities.ControlPanel;
 using Palladium.ViewModels.HelperClasses;
 using static Palladium.Common.Enums.EnumHelper;
+using Palladium.Common.Enums;
 using NorreLio.Palladium.Common.Settings;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
@@ -285,7 +286,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                 // Focus is put back on the edited row after the picker closes, so the grid keeps
                 // its position.
-                FocusedGridCellTerms(SelectedRowIndex, GetDescriptionAttribute(SalesFieldName.Number, true));
+                FocusedGridCellTerms(SelectedRowIndex, EnumHelper.GetDescriptionAttribute(SalesFieldName.Number, true));
 
                 CheckWizardMapTermsCompleted();
             }
@@ -341,7 +342,7 @@ namespace Palladium.ViewModels.ControlPanel
                 if (EventOpenCenterPickerForm != null)
                 { EventOpenCenterPickerForm(); }
 
-                FocusedGridCellProject(SelectedRowIndex, GetDescriptionAttribute(SalesFieldName.Number, true));
+                FocusedGridCellProject(SelectedRowIndex, EnumHelper.GetDescriptionAttribute(SalesFieldName.Number, true));
             }
             catch (Exception ex)
             {
@@ -507,7 +508,7 @@ namespace Palladium.ViewModels.ControlPanel
                     eventOpenAccountPicker();
                 }
 
-                FocusedGridCell(SelectedRowIndex, GetDescriptionAttribute(SalesFieldName.Number, true));
+                FocusedGridCell(SelectedRowIndex, EnumHelper.GetDescriptionAttribute(SalesFieldName.Number, true));
             }
 
             catch (Exception)

@@ -18,6 +18,8 @@ using System.Threading.Tasks;
 using Palladium.DataAccess.Repository;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Helpers;
+using EnAccType = NorreLio.Palladium.Common.Settings.mEnums.PL_AccountType;
+using EnInventoryType = NorreLio.Palladium.Common.Settings.mEnums.PL_InvItemType;
 
 namespace Palladium.ViewModels.ControlPanel
 {
@@ -291,8 +293,8 @@ namespace Palladium.ViewModels.ControlPanel
                         FinancialYearCheckEntity myFinancialYearCheckEntity = 
                             FinancialYearCheckEntities.Where(a => a.IsDateInBetween == false).FirstOrDefault();
                         if (MessageBox.Show("We have detected that the Pastel Company's Current Financial Year is different to the Palladium Company's Financial Year." + Environment.NewLine + Environment.NewLine +
-                            "Current Financial Year Began:" + Environment.NewLine + "Palladium - " + myFinancialYearCheckEntity.YearStarts.Date + Environment.NewLine + "Pastel - " + myFinancialYearCheckEntity.PerStartThis01.Date + Environment.NewLine +
-                            Environment.NewLine + "Current Financial Year Ends:" + Environment.NewLine + "Palladium - " + myFinancialYearCheckEntity.YearEnds.Date + Environment.NewLine + "Pastel - " + myFinancialYearCheckEntity.PerEndThis12.Date +
+                            "Current Financial Year Began:" + Environment.NewLine + "Palladium - " + myFinancialYearCheckEntity.YearStarts.Date + Environment.NewLine + "Pastel - " + myFinancialYearCheckEntity.PerStartThis01?.Date + Environment.NewLine +
+                            Environment.NewLine + "Current Financial Year Ends:" + Environment.NewLine + "Palladium - " + myFinancialYearCheckEntity.YearEnds.Date + Environment.NewLine + "Pastel - " + myFinancialYearCheckEntity.PerEndThis12?.Date +
                             Environment.NewLine + Environment.NewLine + "" + SystemVariables.PL_MessageDisplay + "", SystemVariables.ApplicationProductName, MessageBoxButton.YesNo, MessageBoxImage.Warning) == MessageBoxResult.No)
                         {
                             return false;

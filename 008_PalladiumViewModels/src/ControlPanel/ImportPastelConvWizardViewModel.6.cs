@@ -299,7 +299,7 @@ namespace Palladium.ViewModels.ControlPanel
 											break;
 									}
 
-									mapTaxCodeEntity.Exclusive = utilityPervTaxParameterEntity.DefaultExclusive == 1 ? true : false;
+									mapTaxCodeEntity.Exclusive = utilityPervTaxParameterEntity.DefaultExclusive == 1 ? "Yes" : "No";
 
 									// add to elist
 									MapTaxCodeEntities.Add(mapTaxCodeEntity);

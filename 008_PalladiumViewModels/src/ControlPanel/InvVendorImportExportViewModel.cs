@@ -400,7 +400,7 @@ namespace Palladium.ViewModels.ControlPanel
                                     }
                                     else
                                     {
-                                        importResult = await _invVendorImportExportDB.ImportInvVendor(item, _currencyCode, NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate);
+                                        importResult = await _invVendorImportExportDB.ImportInvVendor(item, _currencyCode, NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate, false);
                                     }
                                     if (EventUpdateProgressStatus != null)
                                     {

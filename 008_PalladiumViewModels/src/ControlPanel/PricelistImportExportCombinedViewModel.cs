@@ -193,8 +193,8 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     // Drops the time of day from the selected range's dates. The entity is changed
                     // in place, so the same entry inside PriceListsByDateList is changed too.
-                    SelectedPriceListsByDate.FinishDate = SelectedPriceListsByDate.FinishDate.Date;
-                    SelectedPriceListsByDate.StartDate = SelectedPriceListsByDate.StartDate.Date;
+                    SelectedPriceListsByDate.FinishDate = SelectedPriceListsByDate.FinishDate?.Date;
+                    SelectedPriceListsByDate.StartDate = SelectedPriceListsByDate.StartDate?.Date;
                 }
             }
             catch (Exception ex)
@@ -502,7 +502,7 @@ namespace Palladium.ViewModels.ControlPanel
                             {
                                 // Child price lists are reported and skipped column by column. The
                                 // other columns still import.
-                                var childPricelist = await new PriceListImportExportDB().IsChildPricelist(priceList);
+                                var childPricelist = await new PriceListImportExportDB().IsChildPricelist(priceList, (int)Palladium.Common.Enums.PriceListType.SpecialSO);
                                 if (childPricelist)
                                 {
                                     System.Windows.Forms.MessageBox.Show(string.Format(ExceptionMessage.ChildPricelistCanNotBeImportedCombined, priceList), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Information);

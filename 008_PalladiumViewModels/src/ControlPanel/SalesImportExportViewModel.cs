@@ -41,6 +41,24 @@ namespace Palladium.ViewModels.ControlPanel
     /// </summary>
     public class SalesImportExportViewModel : BaseViewModel
     {
+        /// <summary>The kinds of sales documents the screen exports or imports, in the order its list shows them (the value is the list position).</summary>
+        public enum SalesType
+        {
+            [System.ComponentModel.Description("Invoices (All)")] Invoice_Sales = 0,
+            [System.ComponentModel.Description("Invoices (Recurring)")] Recurring_Invoice_Sales = 1,
+            [System.ComponentModel.Description("Orders (Standard Template)")] Standard_Sales_Orders = 2,
+            [System.ComponentModel.Description("Lay-bys (Standard Template)")] Layby_Standard_Orders = 3,
+            [System.ComponentModel.Description("Orders (Custom Template)")] Custom_Sales_Orders = 4,
+            [System.ComponentModel.Description("Orders (Game Template)")] Game_Focus_Sales_Orders = 5,
+            [System.ComponentModel.Description("Orders (ZENVAFEN EDI)")] ZENVAFEN_EDI_Sales_Orders = 6,
+            [System.ComponentModel.Description("Quotes (Standard Template)")] Standard_Quotes = 7,
+            [System.ComponentModel.Description("Quotes (ZENVAFEN EDI)")] ZENVAFEN_EDI_Quotes = 8,
+            [System.ComponentModel.Description("Tax Invoices (Temporary)")] Temporary_Tax = 9,
+            [System.ComponentModel.Description("Tax Invoices (Post)")] Post_Tax = 10,
+            [System.ComponentModel.Description("Orders (ZENVAFEN EDI Pre Tax)")] ZENVAFEN_EDI_SO_Pre_Tax = 11,
+            [System.ComponentModel.Description("Orders (ZENVAFEN EDI Tax)")] ZENVAFEN_EDI_SO_Tax = 12
+        }
+
         #region Declarations
 
         SalesImportExportDB _salesImportExportDB;

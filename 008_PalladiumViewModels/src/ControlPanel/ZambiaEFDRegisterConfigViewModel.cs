@@ -412,7 +412,7 @@ namespace Palladium.ViewModels.ControlPanel
                 SelectedTaxCodeEntity.IsRequiresOrderNumber = false;
                 SelectedTaxCodeEntity.ReferenceLabel = string.Empty;
                 SelectedTaxCodeEntity.IsValidateCharacters = false;
-                SelectedTaxCodeEntity.ValidationCharacterType = ValidationCharacterType.Any;
+                SelectedTaxCodeEntity.ValidationCharacterType = (int)global::Palladium.Common.Enums.ValidationCharacterType.Any;
                 SelectedTaxCodeEntity.IsSetLength = false;
                 SelectedTaxCodeEntity.MaxLength = 0;
                 SelectedTaxCodeEntity.MinLength = 0;
@@ -600,7 +600,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                 // The setting is deleted by ID. Only the settings list is reloaded afterwards,
                 // since a setting with mappings never gets this far.
-                await _efdRegisterConfigDB.DeleteEFDRegisterConfig(SelectedEFDRegisterConfigEntity.ID);
+                await _efdRegisterConfigDB.DeleteEFDRegisterConfig((int)SelectedEFDRegisterConfigEntity.ID);
                 GetAllEFDRegisterConfig();
             }
             catch (Exception ex)

@@ -94,6 +94,18 @@ namespace Palladium.ViewModels.HelperClasses
             SendOrOpen(filePath, title, isEmail, emailTo, emailSubject);
         }
 
+        /// <summary>
+        /// Writes the report (a report or its laid out document) as a PDF named fileName (".pdf" is
+        /// added when missing) into folderPath; a file of that name is written over.
+        /// </summary>
+        public static void ExportReportToPDFAtGivenPath(string folderPath, string fileName, object report)
+        {
+            string name = ReplaceUnwantedCharaters(fileName);
+            if (!name.EndsWith(".pdf", StringComparison.OrdinalIgnoreCase))
+                name += ".pdf";
+            new GrapeCity.ActiveReports.Export.Pdf.Section.PdfExport().Export(GetDocument(report), Path.Combine(folderPath, name));
+        }
+
         /// <summary>As ExportReportToPDF, as an Excel workbook; isPageDocument: the report is an already laid out PageDocument.</summary>
         public static void ExportReportToExcel(string title, object report, bool isEmail, string emailTo, string emailSubject, bool isPageDocument, string accountNumber, bool isEncrypt)
         {

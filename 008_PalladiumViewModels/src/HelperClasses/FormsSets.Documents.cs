@@ -46,6 +46,15 @@ namespace Palladium.ViewModels.HelperClasses
             FormColumns["HPCS"] = "strHPCS";
             FormColumns["InvBT"] = "strInvBT";
             FormColumns["InvBTO"] = "strInvBTO";
+            FormColumns["IN"] = "strIN";
+            FormColumns["SO"] = "strSO";
+            FormColumns["QU"] = "strQu";
+            FormColumns["ReceivablesEmailSI"] = "col10";
+            FormColumns["ReceivablesEmailSO"] = "col41";
+            FormColumns["ReceivablesEmailSQ"] = "col42";
+            FormColumns["ReceivablesEmailCL"] = "col47";
+            FormColumns["ReceivablesEmailPL"] = "col48";
+            FormColumns["ReceivablesEmailOverdueInvoices"] = "col68";
             PrinterColumns["PO"] = "strPO";
             PrinterColumns["PI"] = "strPI";
             PrinterColumns["DN"] = "strDN";

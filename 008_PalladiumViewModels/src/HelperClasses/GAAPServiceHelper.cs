@@ -38,6 +38,27 @@ namespace Palladium.ViewModels.HelperClasses
             public decimal AMOUNTEXCL { get; set; }
         }
 
+        /// <summary>A department of the store's service, offered in the department picker.</summary>
+        public class GAAPDepartment
+        {
+            public string DEPARTMENTNAME { get; set; }
+            public bool IsSelected { get; set; }
+        }
+
+        /// <summary>A debtor account of the store's service, offered in the customer picker.</summary>
+        public class GAAPCustomer
+        {
+            public string ACCOUNTNAME { get; set; }
+            public bool IsSelected { get; set; }
+        }
+
+        /// <summary>A pay type of the store's service, offered in the tender type picker.</summary>
+        public class GAAPTenderType
+        {
+            public string PAYTYPEDESCRIPTION { get; set; }
+            public bool IsSelected { get; set; }
+        }
+
         private readonly string _endpointURL;
         private readonly string _apiKey;
         private readonly string _storeEDICode;
@@ -57,7 +78,26 @@ namespace Palladium.ViewModels.HelperClasses
 
         public Task<List<SageEvoTransaction>> GetSageEvoSuppPurchases() => Get("SuppPurchases");
 
-        private async Task<List<SageEvoTransaction>> Get(string resource)
+        public Task<List<GAAPDepartment>> GetDepartments() => Get<GAAPDepartment>("Departments");
+
+        public Task<List<GAAPCustomer>> GetCustomers() => Get<GAAPCustomer>("Customers");
+
+        public Task<List<GAAPTenderType>> GetTenderTypes() => Get<GAAPTenderType>("PayTypes");
+
+        /// <summary>True when the store's service answers the departments call with success; an unreachable service throws.</summary>
+        public async Task<bool> TestConnection()
+        {
+            using (var client = new HttpClient())
+            {
+                client.DefaultRequestHeaders.Add("ApiKey", _apiKey);
+                using (var response = await client.GetAsync(_endpointURL.TrimEnd('/') + "/Departments?storeCode=" + Uri.EscapeDataString(_storeEDICode)))
+                    return response.IsSuccessStatusCode;
+            }
+        }
+
+        private Task<List<SageEvoTransaction>> Get(string resource) => Get<SageEvoTransaction>(resource);
+
+        private async Task<List<T>> Get<T>(string resource)
         {
             using (var client = new HttpClient())
             {
@@ -66,7 +106,7 @@ namespace Palladium.ViewModels.HelperClasses
                 using (var response = await client.GetAsync(url))
                 {
                     response.EnsureSuccessStatusCode();
-                    return JsonConvert.DeserializeObject<List<SageEvoTransaction>>(await response.Content.ReadAsStringAsync()) ?? new List<SageEvoTransaction>();
+                    return JsonConvert.DeserializeObject<List<T>>(await response.Content.ReadAsStringAsync()) ?? new List<T>();
                 }
             }
         }

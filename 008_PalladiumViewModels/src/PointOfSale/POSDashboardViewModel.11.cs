@@ -306,7 +306,7 @@ namespace Palladium.ViewModels.PointOfSale
                     Deposit = DepositValue,
                     Comment = string.Empty,
                     PL_CustTransType = Convert.ToString(NorreLio.Palladium.Common.Settings.mEnums.PL_CustTransType.clTT_RECEIPT),
-                    PL_TaxModule = (int)NorreLio.Palladium.Common.Settings.mEnums.PL_TaxModule.clTXM_SalesAccounting,
+                    PL_TaxModule = (int)modTxFunctions.PL_TaxModule.clTXM_SalesAccounting,
                     PL_TaxType = (int)modTxFunctions.PL_TaxType.clTX_Standard,
                     DefCodeByCustomer = defCodeByCustomer,
                     taxline = taxline,

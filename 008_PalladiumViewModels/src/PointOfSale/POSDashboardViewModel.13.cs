@@ -50,7 +50,7 @@ namespace Palladium.ViewModels.PointOfSale
                 // gives no invoice to load, so both cases are reported to the user as errors.
                 if (isLastInvoiceOnlineStore || string.IsNullOrEmpty(lastInvoiceDocNumber))
                 {
-                    throw new Palladium.Common.Helpers.FileNotFoundException("The document could not be reprinted.");
+                    throw new System.IO.FileNotFoundException("The document could not be reprinted.");
                 }
 
                 RePrintLastInvoiceEntity rePrintLastInvoice = _posDashboardDB.GetPOSRePrintLastInvoiceDetails(lastInvoiceDocNumber).Result;

@@ -151,8 +151,7 @@ namespace Palladium.ViewModels.PointOfSale
         async void RefreshApplyDiscount(bool isCashOnTenderDisc = false)
         {
             // RefreshApplyDiscount is async void, so callers go on before the discount is applied.
-            bool isTaxRate = await isTaxRateCalcSetting(TempGuid);
-            ApplyDiscount(isTaxRate: isTaxRate, IsPaidWithCashOnTender: isCashOnTenderDisc); // Used to calc the line amount
+            ApplyDiscountForCashTender(isCashOnTenderDisc); // Used to calc the line amount
         }
         /// <summary>
         /// Calculates the Contract prices

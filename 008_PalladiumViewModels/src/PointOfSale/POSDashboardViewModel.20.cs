@@ -559,7 +559,7 @@ namespace Palladium.ViewModels.PointOfSale
             }
             #endregion
 
-            LoadHiddenColumns(connectionString);
+            CallRelatedToLines(connectionString);
 
             // Only the first tax-discount line described as "Rounding" is dropped, so a
             // recalculated rounding line does not duplicate it.
@@ -576,7 +576,7 @@ namespace Palladium.ViewModels.PointOfSale
                 IsFieldDateEnabled = true;
                 _isAllowDeleting = true;
                 IsAllowEditingGridCol = true;
-                CallForPickTickets(connectionString);
+                CallAfterLinesLoaded(connectionString);
             }
             catch (Exception ex)
             {
@@ -882,7 +882,7 @@ namespace Palladium.ViewModels.PointOfSale
                         var olddocprice = SalesEntities.ElementAt(i).Price;
                         SalesEntities.ElementAt(i).OrigPrice = olddocprice;
                             SalesEntities.ElementAt(i).Price = priceperdoc;
-                            GridAfterEdit(pColumn: (int)DocLinesColums.colPrice, pRow: (int)i);
+                            GridAfterEdit(col: (int)DocLinesColums.colPrice, row: (int)i);
                     }
                 }
             }
@@ -911,7 +911,7 @@ namespace Palladium.ViewModels.PointOfSale
                         decimal currentPrice = SalesEntities.ElementAt(i).Price;
                         SalesEntities.ElementAt(i).OrigPrice = currentPrice;
                         SalesEntities.ElementAt(i).Price = newPrice;
-                        GridAfterEdit(pColumn: (int)DocLinesColums.colPrice, pRow: i);
+                        GridAfterEdit(col: (int)DocLinesColums.colPrice, row: i);
                     }
                 }
             }

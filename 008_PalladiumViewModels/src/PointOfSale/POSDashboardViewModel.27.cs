@@ -355,7 +355,7 @@ namespace Palladium.ViewModels.PointOfSale
                 if (_isDeserializeExceptionForDocConversion)
                 {
                     for (int i = 0; i < SalesEntities.Count; i++)
-                        ReCalcuateTaxObject(i, connectionString);
+                        CalculateTax(i, connectionString);
                 }
             }
             catch (Exception ex)

@@ -700,7 +700,7 @@ namespace Palladium.ViewModels.PointOfSale
                     // list.
                     var authorizeTracking = new AuthorizeTrackingEntity();
 
-                    authorizeTracking.DocType = (int)HelperClasses.DocType.Invoice;
+                    authorizeTracking.DocType = (int)PrimaryDocType.Invoice;
                     authorizeTracking.IsAdjust = false;
                     authorizeTracking.AuthUserName = _authorizationViewModel.SelectedUser.UserName;
                     authorizeTracking.UserName = CommonProperties.PL_oCurrentUser.UserName;
@@ -789,7 +789,7 @@ namespace Palladium.ViewModels.PointOfSale
                 {
                     throw new InvalidUserOperationException("Please finish current sale before processing an Account Payment.");
                 }
-                CustomerPickViewModel CustomerPicker = new CustomerPickViewModel(InOut: true, Customer: "", PickingReceipt: false, CustomerPO: "", CashCustomer: "", OpetionCredit: false, OptionProject: false, OptionContact: false, FromPOS: true);
+                CustomerPickViewModel CustomerPicker = new CustomerPickViewModel(true, "", false, "", "", false, false, false, true);
 
                 // Picker cancellation returns early; finally still restores the connection and
                 // sets focus, but ClearForm is skipped.

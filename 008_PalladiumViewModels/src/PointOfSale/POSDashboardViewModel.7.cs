@@ -192,7 +192,7 @@ namespace Palladium.ViewModels.PointOfSale
                     // lay-by or a fully paid order.
                     if (!IsLBToInvoice && !IsLBToInvoiceDueBalance)
                     {
-                        CalcTotalsForCashPrice();
+                        btnCashOnTender_ClickAsync(null, null);
 
                         // The saving is the normal total minus the cash-price total, both using
                         // the rounding that applies. For example, 100.00 - 95.00 = 5.00.
@@ -243,8 +243,8 @@ namespace Palladium.ViewModels.PointOfSale
                     // If the payment form is cancelled, nothing is saved and the search box gets
                     // focus again.
                     if (await _splitPaymentsViewModel.LoadTheForm(PayScrnAmount, true, IsReturnVisible, DocNumber, convertDocNum: convertDocNum,
-                        sessionCurrency: sessionCurrency, POSDrawerName: PL_POSDrawerName, allowCashOnly: !PL_POSAllowAcctSales, isLBToInvoice: IsLBToInvoice, 
-                        isSOToInvoice: isSoAndLbToInvoiceWithAllowReceipt,isPOSInvoice: true,ExchangeValue: ExchangeValue) == false)
+                        currencyCode: sessionCurrency, isCaptured: false, isCODTermSelected: false, pOSDrawer: PL_POSDrawerName, isCashSale: !PL_POSAllowAcctSales, isLayBy: IsLBToInvoice, 
+                        isSOAndLBtoInvoice: isSoAndLbToInvoiceWithAllowReceipt,isPOS: true,ExchangeValue: ExchangeValue) == false)
                     {
                         FocusAutoSerch();
                         return;
@@ -344,7 +344,7 @@ namespace Palladium.ViewModels.PointOfSale
                     }
 
                     // Tender, numbering and credit checks apply only to new documents. Adjustments
-                    // go straight to ProcessDocuments and keep their existing number.
+                    // go straight to Doc and keep their existing number.
                     if (IsAdjusting == false)
                     {
                         if (IsLBChecked)
@@ -357,11 +357,13 @@ namespace Palladium.ViewModels.PointOfSale
                                 true, 
                                 IsReturnVisible, 
                                 DocNumber, 
-                                sessionCurrency: sessionCurrency,
-                                POSDrawerName: PL_POSDrawerName,
-                                allowCashOnly: !PL_POSAllowAcctSales,
-                                isLBToInvoice: IsLBToInvoice,
-                                isPOSInvoice: false,
+                                currencyCode: sessionCurrency,
+                                isCaptured: false,
+                                isCODTermSelected: false,
+                                pOSDrawer: PL_POSDrawerName,
+                                isCashSale: !PL_POSAllowAcctSales,
+                                isLayBy: IsLBToInvoice,
+                                isPOS: false,
                                 ExchangeValue: ExchangeValue) == false)
                             {
                                 FocusAutoSerch();
@@ -395,7 +397,7 @@ namespace Palladium.ViewModels.PointOfSale
                             }
                         }
                     }
-                    if (await ProcessDocuments() == false)
+                    if (await Doc() == false)
                     {
                         return;
                     }

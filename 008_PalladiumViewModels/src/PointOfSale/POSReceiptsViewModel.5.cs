@@ -47,7 +47,7 @@ namespace Palladium.ViewModels.PointOfSale
                 // approved by an administrator or a user holding the open-previous-receipts right.
                 bool isSecurityOff = true;
 
-                if (PL_oCurrentUser.IsAdmin)
+                if (CommonProperties.PL_oCurrentUser.IsAdmin)
                     isSecurityOff = false;
 
                 if (isSecurityOff)
@@ -98,7 +98,7 @@ namespace Palladium.ViewModels.PointOfSale
                     authorizeTracking.DocType = 2;
                     authorizeTracking.IsAdjust = false;
                     authorizeTracking.AuthUserName = authorization.SelectedUser.UserName;
-                    authorizeTracking.UserName = PL_oCurrentUser.UserName;
+                    authorizeTracking.UserName = CommonProperties.PL_oCurrentUser.UserName;
                     authorizeTracking.ChangeType = 8;
 
                     // The reason code is set only when a reason was chosen, so an empty selection
@@ -621,7 +621,7 @@ namespace Palladium.ViewModels.PointOfSale
             // Document search and enquiries need both a customer and the user's
             // accounts-receivable browse right; entering a customer also clears any earlier search
             // text.
-            if (!string.IsNullOrEmpty(CustNumber) && PL_oCurrentUser.ARBrowser)
+            if (!string.IsNullOrEmpty(CustNumber) && CommonProperties.PL_oCurrentUser.ARBrowser)
             {
                 IsEnquiriesEnabled = true;
                 IsDocSearchEnableBtn = IsDocSearchEnable = true;
@@ -737,7 +737,7 @@ namespace Palladium.ViewModels.PointOfSale
                 return;
             }
 
-            accountPickerViewModel = new ViewModels.ControlPanel.AccountPickerViewModel(AcctToFind.AcAllBankTranGL, false, true, "All Currencies", "", mEnums.PL_DepartmentReq.blnPanelReq, null, false, "", null);
+            accountPickerViewModel = new ControlPanel.AccountPickerViewModel(AcctToFind.AcAllBankTranGL, false, true, "All Currencies", "", mEnums.PL_DepartmentReq.blnPanelReq, null, false, "", null);
 
             if (EventAccountPicker != null)
             {

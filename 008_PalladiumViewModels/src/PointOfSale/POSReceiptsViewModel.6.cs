@@ -668,7 +668,7 @@ namespace Palladium.ViewModels.PointOfSale
                 // The shared name marks that a record is running, for code that reads
                 // SystemVariables.
                 SystemVariables.PL_NameRecord = "Record";
-                this.FileRecord();
+                this.RecordPOSReceipt();
             }
             catch (Exception Ex)
             {

@@ -569,7 +569,7 @@ namespace Palladium.ViewModels.Workshop
                 // The loaded document keeps its contents but receives its own new number, so
                 // saving creates a new document rather than overwriting the source.
                 DocNumber = GetNextDocNumber();
-                await RetrieveCustomerSettings();
+                await RetrieveCustomerSettings(false);
                 // Terms are applied after the customer settings load so the customer's defaults do
                 // not replace the source document's terms.
                 SelectedTerms = terms;

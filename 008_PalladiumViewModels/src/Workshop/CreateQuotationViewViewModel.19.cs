@@ -18,6 +18,8 @@ namespace Palladium.ViewModels.Workshop
     using Palladium.Common.Helpers;
     using Palladium.DataAccess.Repository.Inventory;
     using Palladium.DataAccess.Repository.Workshop;
+    using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
+    using NoDataFoundException = Palladium.Common.Helpers.NoDataFoundException;
 
     /// <summary>
     /// CreateQuotationViewViewModel.
@@ -35,7 +37,7 @@ namespace Palladium.ViewModels.Workshop
                 // earlier are still there when the form is reopened.
                 if (this._splitPaymentsViewModel == null)
                 {
-                    this._splitPaymentsViewModel = new SplitPaymentsViewModel(isFromJobSheet: false);
+                    this._splitPaymentsViewModel = new SplitPaymentsViewModel();
                 }
 
                 string termCode = this.DocNumber;
@@ -501,7 +503,7 @@ namespace Palladium.ViewModels.Workshop
                     throw new NoDataFoundException(ExceptionMessage.UserNotFoundMessage);
                 }
 
-                this.OpenUserEntered(processDocEntity.UserName, processDocEntity.SystemDate);
+                this.OpenUserEntered(processDocEntity.UserName, processDocEntity.SystemDate.GetValueOrDefault());
             }
             catch (Exception ex)
             {
@@ -539,7 +541,7 @@ namespace Palladium.ViewModels.Workshop
 
                 if (this._transactionType == WSTransactionType.Invoice)
                 {
-                    int journalId = await this._createQuotationDB.GetJournalIdFromCode(this.DocNumber);
+                    long journalId = await this._createQuotationDB.GetJournalIdFromCode(this.DocNumber);
 
                     SalesFormJEReportViewModel sfj = new SalesFormJEReportViewModel(journalId, this.DocumentDate, this.DocNumber, false, false);
 

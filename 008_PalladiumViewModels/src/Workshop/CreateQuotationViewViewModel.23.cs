@@ -75,7 +75,7 @@ namespace Palladium.ViewModels.Workshop
                                 _defaultOptions.GPCalcInvLevel,
                                 _defaultOptions.GPCalcLPP,
                                 DefaultInvLocation,
-                                CommonProperties.PL_oCurrentUser.UserName);
+                                CommonProperties.PL_oCurrentUser.UserName, SystemVariables.IsBPToolsModes);
 
                             decimal? pricebyDocDate;
                             try
@@ -138,7 +138,7 @@ namespace Palladium.ViewModels.Workshop
 
                                 // Labour is always sold per "Each", whatever sell unit the stock
                                 // record holds.
-                                if (_invList.Type == ItemType.Labour)
+                                if (_invList.Type == (int)ItemType.Labour)
                                 {
                                     ProcessDocDTEntities.ElementAt(row).Unit = "Each";
                                 }
@@ -152,13 +152,13 @@ namespace Palladium.ViewModels.Workshop
                                 // Every non-stock type gets a conversion factor of exactly one, so
                                 // one sold unit equals one stock unit. Only stock items use the
                                 // stored SellFromStock.
-                                if (_invList.Type != ItemType.StockItem)
+                                if (_invList.Type != (int)ItemType.StockItem)
                                 {
                                     ProcessDocDTEntities.ElementAt(row).SellFromStock = decimal.One;
 
                                     // Every buyout item added increments the counter and refreshes
                                     // the buyout cost button.
-                                    if (_invList.Type == ItemType.BuyoutItem)
+                                    if (_invList.Type == (int)ItemType.BuyoutItem)
                                     {
                                         _isBuyoutItemSelected = true;
                                         _buyoutItemSelected = this._buyoutItemSelected + 1;
@@ -249,7 +249,7 @@ namespace Palladium.ViewModels.Workshop
                                 // Buyout items are costed at the standard cost fetched above. All
                                 // other types use the GP calculation value from the inventory
                                 // lookup.
-                                if (_invList.Type == ItemType.BuyoutItem)
+                                if (_invList.Type == (int)ItemType.BuyoutItem)
                                     ProcessDocDTEntities.ElementAt(row).Cost = Convert.ToDecimal(_standardCost);
                                 else
                                     ProcessDocDTEntities.ElementAt(row).Cost = _invList.GPCalc;
@@ -317,8 +317,8 @@ namespace Palladium.ViewModels.Workshop
                                 // Stock and buyout lines hold StockQty in stock units, rounded to
                                 // 4 places. For example, a quantity of 3 with a factor of 0.3333
                                 // gives 0.9999.
-                                if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.StockItem ||
-                                    ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                                if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.StockItem ||
+                                    ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                                 {
                                     switch (_transactionType)
                                     {
@@ -348,7 +348,7 @@ namespace Palladium.ViewModels.Workshop
                                             break;
                                     }
                                 }
-                                else if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.FixedInventory)
+                                else if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.FixedInventory)
                                 {
                                     switch (_transactionType)
                                     {
@@ -498,12 +498,12 @@ namespace Palladium.ViewModels.Workshop
                         // Only stock items convert through SellFromStock. Buyout and all other
                         // types use the raw quantity, unlike a new line, where buyout lines are
                         // converted.
-                        if (ProcessDocDTEntities.ElementAt(row).Type != ItemType.StockItem &&
-                            ProcessDocDTEntities.ElementAt(row).Type != ItemType.BuyoutItem)
+                        if (ProcessDocDTEntities.ElementAt(row).Type != (int)ItemType.StockItem &&
+                            ProcessDocDTEntities.ElementAt(row).Type != (int)ItemType.BuyoutItem)
                         {
                             ProcessDocDTEntities.ElementAt(row).StockQty = qty;
                         }
-                        else if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                        else if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                         {
                             ProcessDocDTEntities.ElementAt(row).StockQty = qty;
                         }
@@ -528,8 +528,8 @@ namespace Palladium.ViewModels.Workshop
 
                         // The amount basis is the sold quantity for stock and buyout items, and
                         // the stock quantity for all other types.
-                        if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.StockItem ||
-                            ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                        if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.StockItem ||
+                            ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                         {
                             unitQty = qty;
                         }
@@ -648,12 +648,12 @@ namespace Palladium.ViewModels.Workshop
                     else
                     {
                         ProcessDocDTEntities.ElementAt(row).JobQty = Math.Round(qty, _decPlaces);
-                        if (ProcessDocDTEntities.ElementAt(row).Type != ItemType.StockItem &&
-                            ProcessDocDTEntities.ElementAt(row).Type != ItemType.BuyoutItem)
+                        if (ProcessDocDTEntities.ElementAt(row).Type != (int)ItemType.StockItem &&
+                            ProcessDocDTEntities.ElementAt(row).Type != (int)ItemType.BuyoutItem)
                         {
                             ProcessDocDTEntities.ElementAt(row).StockQty = qty;
                         }
-                        else if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                        else if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                         {
                             ProcessDocDTEntities.ElementAt(row).StockQty = qty;
                         }
@@ -673,8 +673,8 @@ namespace Palladium.ViewModels.Workshop
                         }
                         decimal unitQty;
 
-                        if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.StockItem ||
-                            ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                        if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.StockItem ||
+                            ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                         {
                             unitQty = qty;
                         }
@@ -798,8 +798,8 @@ namespace Palladium.ViewModels.Workshop
                     }
                     decimal discPercent = ProcessDocDTEntities.ElementAt(row).DiscountPercentage;
                     decimal quantity;
-                    if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.StockItem ||
-                          ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                    if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.StockItem ||
+                          ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                     {
                         switch (_transactionType)
                         {
@@ -899,8 +899,8 @@ namespace Palladium.ViewModels.Workshop
                     _isDTLinesChanged = true;
                     decimal discPercent = ProcessDocDTEntities.ElementAt(row).DiscountPercentage;
                     decimal quantity;
-                    if (ProcessDocDTEntities.ElementAt(row).Type == ItemType.StockItem ||
-                          ProcessDocDTEntities.ElementAt(row).Type == ItemType.BuyoutItem)
+                    if (ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.StockItem ||
+                          ProcessDocDTEntities.ElementAt(row).Type == (int)ItemType.BuyoutItem)
                     {
                         switch (_transactionType)
                         {

@@ -135,7 +135,7 @@ namespace Palladium.ViewModels.Workshop
                         {
                             // Bins load before the inventory check, so an unknown item still gets
                             // a bin lookup before the exception is thrown.
-                            base.GetAllBinItems(ProcessDocDTEntities[i].Number, ProcessDocDTEntities[i].Location, i, DocNumber);
+                            GetAllBinItems(ProcessDocDTEntities[i].Number, ProcessDocDTEntities[i].Location, i, DocNumber);
                         }
                         if (!string.IsNullOrEmpty(ProcessDocDTEntities[i].Number))
                         {
@@ -172,7 +172,7 @@ namespace Palladium.ViewModels.Workshop
                             TaxOptions.Add(SKU.ToString());
 
                             //Set Value of Input Tax Line
-                            clTaxLine ProcessTaxLine = new clTaxLine(ref _taxCodes, ref _customerExemptions, ref TaxOptions);
+                            clTaxLine ProcessTaxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref TaxOptions);
 
                             // The code and amount are set after construction, and the total below
                             // is read only after both are in place.
@@ -190,7 +190,7 @@ namespace Palladium.ViewModels.Workshop
                             if (ProcessTaxLine.Count == 1 && ProcessDocDTEntities[i].Tax != 0)
                             {
                                 //Tax amount is over ride by user
-                                ProcessTaxLine[0].EnterTaxAmount = ProcessDocDTEntities[i].Tax;
+                                ProcessTaxLine.get_DetailLine(0).EnterTaxAmount = ProcessDocDTEntities[i].Tax;
                                 // The total is read after the override, so the row shows the
                                 // user's amount as the tax line returns it.
                                 ProcessDocDTEntities[i].Tax = ProcessTaxLine.ReturnTotalTax();

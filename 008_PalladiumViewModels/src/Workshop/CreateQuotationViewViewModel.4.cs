@@ -381,7 +381,7 @@ namespace Palladium.ViewModels.Workshop
                 // serial or lot item type exists for the order sales type.
                 if (_transactionType == WSTransactionType.InvoiceJob)
                 {
-                    int intSerialLotItems = await _salesDB.GetSerialLotTypes((byte)ARSalesType.Order);
+                    int intSerialLotItems = await _salesDB.GetSerialLotTypes(ARSalesType.Order);
                     IsSerialOrLotVisible = (intSerialLotItems > 0) ? true : false;
                 }
 

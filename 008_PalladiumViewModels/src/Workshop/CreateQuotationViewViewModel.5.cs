@@ -102,7 +102,7 @@ namespace Palladium.ViewModels.Workshop
             if (InternalAssetInfo.IsInternalAsset == true)
             {
                 if (_transactionType == WSTransactionType.INVOICE || _transactionType == WSTransactionType.JOB ||
-                                    _transactionType == WSTransactionType.QUOTE)
+                                    _transactionType == WSTransactionType.Quote)
                 {
                     int rowCount = rowIndex;
                     int rowMaxCount = rowIndex;
@@ -214,7 +214,7 @@ namespace Palladium.ViewModels.Workshop
 
                 switch (_transactionType)
                 {
-                    case WSTransactionType.QUOTE:
+                    case WSTransactionType.Quote:
                         GridAfterEdit(SalesFieldName.Qty.GetDescriptionAttribute(), _rowLoadDimensions);
                         break;
                     case WSTransactionType.JOB:
@@ -340,7 +340,7 @@ namespace Palladium.ViewModels.Workshop
                 if (fieldName == SalesFieldName.UsedQty.GetDescriptionAttribute())
                 {
                     await UsedQtyChanged(row, isCancelAssign, isSerialLot);
-                    if (_transactionType != WSTransactionType.QUOTE)
+                    if (_transactionType != WSTransactionType.Quote)
                     {
                         if (_createQuotationDB == null)
                             _createQuotationDB = new CreateQuotationDB();
@@ -371,7 +371,7 @@ namespace Palladium.ViewModels.Workshop
                 {
                     case "Number":
                         #region Number Block
-                        if (_transactionType == WSTransactionType.QUOTE || _transactionType == WSTransactionType.JOB || _transactionType == WSTransactionType.INVOICE)
+                        if (_transactionType == WSTransactionType.Quote || _transactionType == WSTransactionType.JOB || _transactionType == WSTransactionType.INVOICE)
                         {
                             if (await _salesDB.GetApprovalForInventory(ProcessDocDTEntities.ElementAt(row).Number) && _transactionType == WSTransactionType.JOB)
                             {
@@ -390,7 +390,7 @@ namespace Palladium.ViewModels.Workshop
 
                                 ProcessDocDTEntities.ElementAt(row).LocationName = Convert.ToString(SalesDB._dbEntity.LocationName);
                                 ProcessDocDTEntities.ElementAt(row).StockQuantity = ProcessDocDTEntities.ElementAt(row).OrgStockQuantity = Convert.ToDecimal(SalesDB._dbEntity.StockQuantity);
-                                if (_transactionType != WSTransactionType.QUOTE && (_isBuyoutItemSelected != true))
+                                if (_transactionType != WSTransactionType.Quote && (_isBuyoutItemSelected != true))
                                 {
                                     ProcessDocDTEntities.ElementAt(row).CostPrice = Convert.ToDecimal(SalesDB._dbEntity.CostPrice);
                                     ProcessDocDTEntities.ElementAt(row).OrigCostPrice = Convert.ToDecimal(SalesDB._dbEntity.CostPrice);
@@ -448,7 +448,7 @@ namespace Palladium.ViewModels.Workshop
                         }
 
                         AssignCommonValuesForQty(row);
-                        if (_transactionType == WSTransactionType.QUOTE || _transactionType == WSTransactionType.JOB)
+                        if (_transactionType == WSTransactionType.Quote || _transactionType == WSTransactionType.JOB)
                         {
                             await IntAssetTrxPriceProcNew(false);
                         }

@@ -190,14 +190,7 @@ namespace Palladium.ViewModels.Workshop
                 GridAfterEdit(
                     fieldName: EnumHelper.GetDescriptionAttribute(SalesFieldName.MarginPercentage, true),
                     row: row,
-                    isProcessFromCommandSearch: false,
-                    isFromWarehouse: false,
-                    isFromContract: false,
-                    isFromOrigDoc: false,
-                    isFromUOMGrid: false,
-                    isFromInvoicedQtyEvent: true,
-                    isBypassContractPricing: isBypassContractPricing,
-                    nonGridEntryForComments: false);
+                    isBypassContractPricing: isBypassContractPricing);
             }
             catch (Exception ex)
             {

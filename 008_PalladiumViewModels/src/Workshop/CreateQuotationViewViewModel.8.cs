@@ -391,15 +391,15 @@ namespace Palladium.ViewModels.Workshop
                                 {
                                     case WSTransactionType.Quotations:
                                         ProcessDocDTEntities.ElementAt(row).Qty = ProcessDocDTEntities.ElementAt(row).Qty < decimal.Zero ? (unassignedSerialNumber * decimal.MinusOne) : unassignedSerialNumber;
-                                        this.GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty, true), row, isFromErrorChecker: false, isFromCopyIN: false, isFromPageLoads: false, isFromProcessJob: false, isFromProcessJobUI: false, isCopyFromProcessJob: false, isAdditionalCost: false, isFromMassChengerSerialChecker: false);
+                                        this.GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty, true), row);
                                         break;
                                     case WSTransactionType.ProcessJob:
                                         ProcessDocDTEntities.ElementAt(row).JobQty = ProcessDocDTEntities.ElementAt(row).JobQty < decimal.Zero ? (unassignedSerialNumber * decimal.MinusOne) : unassignedSerialNumber;
-                                        this.GridAfterEdit("JobQty", row, isFromErrorChecker: false, isFromCopyIN: false, isFromPageLoads: false, isFromProcessJob: false, isFromProcessJobUI: false, isCopyFromProcessJob: false, isAdditionalCost: false, isFromMassChengerSerialChecker: false);
+                                        this.GridAfterEdit("JobQty", row);
                                         break;
                                     case WSTransactionType.InvoiceJob:
                                         ProcessDocDTEntities.ElementAt(row).UsedQty = ProcessDocDTEntities.ElementAt(row).UsedQty < decimal.Zero ? (unassignedSerialNumber * decimal.MinusOne) : unassignedSerialNumber;
-                                        this.GridAfterEdit("UsedQty", row, isFromErrorChecker: false, isFromCopyIN: false, isFromPageLoads: false, isFromProcessJob: false, isFromProcessJobUI: false, isCopyFromProcessJob: false, isAdditionalCost: false, isFromMassChengerSerialChecker: false);
+                                        this.GridAfterEdit("UsedQty", row);
                                         break;
                                     default:
                                         break;

@@ -161,7 +161,7 @@ namespace Palladium.ViewModels.Workshop
             try
             {
                 _standardCost = await this._commonAccessDB.GetStandardCost(part);
-                _invList = await this._commonAccessDB.GetInventoryData(part, this.RetrieveCustomerSetting.Pricelist, _defaultOptions.GPCalcInvLevel, _defaultOptions.GPCalcLPP, this.DefaultInvLocation, CommonProperties.PL_oCurrentUser.UserName);
+                _invList = await this._commonAccessDB.GetInventoryData(part, this.RetrieveCustomerSetting.Pricelist, _defaultOptions.GPCalcInvLevel, _defaultOptions.GPCalcLPP, this.DefaultInvLocation, CommonProperties.PL_oCurrentUser.UserName, SystemVariables.IsBPToolsModes);
                 var salesPrice = new decimal();
 
                 try

@@ -1309,7 +1309,7 @@ namespace Palladium.ViewModels.Workshop
             try
             {
                 // Stores the raw next number. GetNextDocNumber formats it into the displayed code.
-                _nextServicebaleItemNumber = (await _serviceableItemsDB.GetNextServiceableItemNumber()).SINumber;
+                _nextServicebaleItemNumber = Convert.ToInt64((await _serviceableItemsDB.GetNextServiceableItemNumber()).SINumber);
                 ServiceableItemCode = GetNextDocNumber(0);
             }
             catch (Exception ex)
@@ -1939,7 +1939,7 @@ namespace Palladium.ViewModels.Workshop
             try
             {
                 // The account picker is limited to item cost accounts.
-                var acctPickVM = new AccountPickerViewModel(AcctToFind: AcctToFind.ItemCosts);
+                var acctPickVM = new AccountPickerViewModel(AcctToFind.ItemCosts, false, false);
                 if (EventOpenAccountPickerForm != null)
                 {
                     EventOpenAccountPickerForm(acctPickVM);
@@ -2010,7 +2010,7 @@ namespace Palladium.ViewModels.Workshop
                 if (!IsEnabledAdjustButton) { throw new InvalidUserOperationException(ExceptionMessage.UserReadExceptionMessage); }
                 var processEntity = await _createQuotationDB.GetWSUserData(_transactionType, ServiceableItemCode);
                 if (processEntity == null) { throw new NoDataFoundException(ExceptionMessage.UserNotFoundMessage); }
-                OpenUserEntered(processEntity.UserName, processEntity.SystemDate);
+                OpenUserEntered(processEntity.UserName, processEntity.SystemDate.GetValueOrDefault());
             }
             catch (Exception ex)
             {

@@ -48,10 +48,15 @@ namespace Palladium.ViewModels.YodleeIntegrationService
 
     public partial class AccountListModel
     {
-        public Account[] account { get; set; }
+        public System.Collections.Generic.List<Account> account { get; set; }
     }
 
-    public partial class Account { }
+    /// <summary>A bank account the link found: its Yodlee id and the bank's account number.</summary>
+    public partial class Account
+    {
+        public long id { get; set; }
+        public string accountNumber { get; set; }
+    }
 
     public partial class LinkedAccountDetailsModel
     {

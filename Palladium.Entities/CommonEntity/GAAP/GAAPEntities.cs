@@ -61,8 +61,8 @@ namespace Palladium.Entities.CommonEntity.GAAP
         public bool IsNotMapped { get => _isNotMapped; set => Set(ref _isNotMapped, value); }
         private string _accountType;
         public string AccountType { get => _accountType; set => Set(ref _accountType, value); }
-        private int _module;
-        public int Module { get => _module; set => Set(ref _module, value); }
+        private string _module;
+        public string Module { get => _module; set => Set(ref _module, value); }
         private decimal _debitAmount;
         public decimal DebitAmount { get => _debitAmount; set => Set(ref _debitAmount, value); }
         private decimal _creditAmount;
@@ -77,8 +77,8 @@ namespace Palladium.Entities.CommonEntity.GAAP
         public string GLContraAccountDec { get => _gLContraAccountDec; set => Set(ref _gLContraAccountDec, value); }
         private bool _isDebit;
         public bool IsDebit { get => _isDebit; set => Set(ref _isDebit, value); }
-        private DateTime _transactionDate;
-        public DateTime TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
+        private string _transactionDate;
+        public string TransactionDate { get => _transactionDate; set => Set(ref _transactionDate, value); }
         private string _taxCode;
         public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private bool _isVatAccount;

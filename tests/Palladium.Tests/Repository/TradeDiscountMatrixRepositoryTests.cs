@@ -25,13 +25,13 @@ namespace Palladium.Tests.Repository
             var period = Guid.NewGuid();
             await db.AddTradeDiscountMatrix(new TradeDiscountMatrixEntity { MatrixType = "GOLD", Description = "Gold customers",
                 TradeDiscountMatrixTypes = new TradeDiscountMatrixTypesEntity { MatrixID = period, StartDate = new DateTime(2026, 1, 1), FinishDate = new DateTime(2026, 12, 31) },
-                MatrixTypesDT = new List<TradeDiscountMatrixTypeDTEntity> { new TradeDiscountMatrixTypeDTEntity { MatrixID = period, LineNo = 1, ValueFrom = "0", ValueTo = "1000", DiscPerc = 5m, Type = 0 } } }, false);
+                MatrixTypesDT = new List<TradeDiscountMatrixTypeDTEntity> { new TradeDiscountMatrixTypeDTEntity { MatrixID = period, LineNo = 1, ValueFrom = 0m, ValueTo = 1000m, DiscPerc = 5m, Type = 0 } } }, false);
             await db.AddTradeDiscountMatrix(new TradeDiscountMatrixEntity { MatrixType = "PLATINUM", OldMatrixType = "GOLD", Description = "Top customers" }, false);
 
             Assert.Equal("PLATINUM", (await db.GetTradeDiscMatrixTypes()).Single().MatrixType);
             var line = (await db.GetTradeDiscMatrixTypeInv()).Single();
             Assert.Equal(5m, line.DiscPerc);
-            Assert.Equal(1000m, decimal.Parse(line.ValueTo, System.Globalization.CultureInfo.InvariantCulture));
+            Assert.Equal(1000m, line.ValueTo);
 
             var copy = await db.CopyTradeDiscountMatrix("PLATINUM");
             Assert.Equal("PLATINUM COPY", copy.MatrixType);

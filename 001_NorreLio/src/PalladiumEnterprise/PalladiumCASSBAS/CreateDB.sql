@@ -23343,3 +23343,86 @@ CREATE TABLE [dbo].[tblUtilityProjects] (
     [bitInactive] bit NULL DEFAULT 0
 )
 GO
+
+-- ===================== Bank feeds (012 YodleeStatementImportService) =====================
+-- The statement lines a bank feed brought in for a bank account, pending review until the bank
+-- manager takes them (IsProcessed); Amount unsigned, TransactionType 1 credit (in), 2 debit (out).
+CREATE TABLE [dbo].[tblYodleeTransactions] (
+    [Id] bigint IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    [ConfigurationId] bigint NULL,
+    [AccountNumber] nvarchar(100) NULL,
+    [PalladiumBankAccount] nvarchar(50) NULL,
+    [AccountId] nvarchar(100) NULL,
+    [bankId] int NULL,
+    [Reference] nvarchar(255) NULL,
+    [TransactionDate] datetime NULL,
+    [StatementDescription] nvarchar(max) NULL,
+    [Amount] decimal(19,4) NULL DEFAULT 0,
+    [TransactionType] tinyint NULL,
+    [RetrivedDate] datetime NULL,
+    [IsProcessed] bit NULL DEFAULT 0
+)
+GO
+
+-- The balance a bank account's feed runs from, as the user confirmed it.
+CREATE TABLE [dbo].[tblYodleeOpeningBalance] (
+    [PalladiumBankAccount] nvarchar(50) NOT NULL PRIMARY KEY,
+    [OpeningBalance] decimal(19,4) NULL DEFAULT 0,
+    [RetrivedDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblYodleeTransactionTypes] (
+    [Id] tinyint NOT NULL PRIMARY KEY,
+    [Name] nvarchar(50) NULL
+)
+GO
+
+INSERT INTO [dbo].[tblYodleeTransactionTypes] ([Id], [Name]) VALUES (1, N'Credit'), (2, N'Debit')
+GO
+
+-- ===================== Delivery advice to invoice (012 SalesService.UpdateSalesOrdersAfterConversion) =====================
+-- After an invoice took up delivery advice lines (tblInvoiceDocDT.strOrdDADocID/intDALineNo):
+-- what remains to invoice of those lines drops by the invoiced quantities; an advice with nothing
+-- left is cleared by the user; an invoice made from a single advice records the advice's sales
+-- order; a sales order behind the advices is cleared once nothing remains to deliver and none of
+-- its advices is open.
+CREATE PROCEDURE [dbo].[ssp_ConvertDAToInvSO]
+    @SQbitSingleDA bit,
+    @SQstrInvDocID nvarchar(100),
+    @SQstrUserName nvarchar(255)
+AS
+BEGIN
+    SET NOCOUNT ON;
+
+    UPDATE [dbo].[tblOrderDocDADT]
+    SET [decQtyRemain] = CASE WHEN ISNULL([decQtyRemain], 0) - ISNULL((SELECT SUM(I.[decQty]) FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID AND I.[strOrdDADocID] = [tblOrderDocDADT].[strOrdDADocID] AND I.[intDALineNo] = [tblOrderDocDADT].[intLineNo]), 0) > 0
+                              THEN ISNULL([decQtyRemain], 0) - ISNULL((SELECT SUM(I.[decQty]) FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID AND I.[strOrdDADocID] = [tblOrderDocDADT].[strOrdDADocID] AND I.[intDALineNo] = [tblOrderDocDADT].[intLineNo]), 0) ELSE 0 END,
+        [decStockDAQtyRemain] = CASE WHEN ISNULL([decStockDAQtyRemain], 0) - ISNULL((SELECT SUM(I.[decStockQty]) FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID AND I.[strOrdDADocID] = [tblOrderDocDADT].[strOrdDADocID] AND I.[intDALineNo] = [tblOrderDocDADT].[intLineNo]), 0) > 0
+                              THEN ISNULL([decStockDAQtyRemain], 0) - ISNULL((SELECT SUM(I.[decStockQty]) FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID AND I.[strOrdDADocID] = [tblOrderDocDADT].[strOrdDADocID] AND I.[intDALineNo] = [tblOrderDocDADT].[intLineNo]), 0) ELSE 0 END
+    WHERE EXISTS (SELECT 1 FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID AND I.[strOrdDADocID] = [tblOrderDocDADT].[strOrdDADocID] AND I.[intDALineNo] = [tblOrderDocDADT].[intLineNo]);
+
+    UPDATE [dbo].[tblOrderDocDA]
+    SET [bitCleared] = 1, [dteSystemDate] = GETDATE(), [strUserName] = @SQstrUserName
+    WHERE [strOrdDADocID] IN (SELECT I.[strOrdDADocID] FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID)
+      AND ISNULL([bitCleared], 0) = 0
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblOrderDocDADT] D WHERE D.[strOrdDADocID] = [tblOrderDocDA].[strOrdDADocID] AND ISNULL(D.[decQtyRemain], 0) > 0);
+
+    IF @SQbitSingleDA = 1
+        UPDATE [dbo].[tblInvoiceDoc]
+        SET [strOrdDocID] = ISNULL((SELECT TOP 1 DA.[strOrdDocID] FROM [dbo].[tblOrderDocDA] DA WHERE DA.[strOrdDADocID] IN (SELECT I.[strOrdDADocID] FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID) AND DA.[strOrdDocID] IS NOT NULL ORDER BY DA.[strOrdDADocID]), [strOrdDocID]),
+            [bitFromSO] = CASE WHEN EXISTS (SELECT 1 FROM [dbo].[tblOrderDocDA] DA WHERE DA.[strOrdDADocID] IN (SELECT I.[strOrdDADocID] FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID) AND DA.[strOrdDocID] IS NOT NULL) THEN 1 ELSE ISNULL([bitFromSO], 0) END
+        WHERE [strInvDocID] = @SQstrInvDocID;
+
+    UPDATE [dbo].[tblOrderDoc]
+    SET [bitCleared] = 1
+    WHERE [intDocType] = 1 AND ISNULL([bitCleared], 0) = 0
+      AND [strOrdDocID] IN (SELECT DA.[strOrdDocID] FROM [dbo].[tblOrderDocDA] DA WHERE DA.[strOrdDADocID] IN (SELECT I.[strOrdDADocID] FROM [dbo].[tblInvoiceDocDT] I WHERE I.[strInvDocID] = @SQstrInvDocID))
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblOrderDocDT] L WHERE L.[strOrdDocID] = [tblOrderDoc].[strOrdDocID] AND ISNULL(L.[decQtyRemaining], 0) > 0)
+      AND NOT EXISTS (SELECT 1 FROM [dbo].[tblOrderDocDA] DA WHERE DA.[strOrdDocID] = [tblOrderDoc].[strOrdDocID] AND ISNULL(DA.[bitCleared], 0) = 0);
+END
+GO
+
+-- The drawer's petty cash account (frmPOSDrawer "Petty Cash Account", arListPOSDrawers PettyCashAcct), an account string like intOverShortAcct
+ALTER TABLE [dbo].[tblPOSDr] ADD [intPettyCashAcct] nvarchar(50) NULL
+GO

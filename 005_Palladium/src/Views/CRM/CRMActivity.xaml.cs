@@ -41,7 +41,7 @@ namespace Palladium.Views.CRM
         /// </summary>
         /// <param name="cRMActivityViewModel">The c RM activity view model.</param>
         /// <param name="isEdit">if set to <c>true</c> [is edit].</param>
-        public CRMActivity(CRMActivityViewModel cRMActivityViewModel, bool isEdit)
+        public CRMActivity(CRMActivityViewModel cRMActivityViewModel, bool isEdit = false)
         {
             InitializeComponent();
             _cRMActivityViewModel = cRMActivityViewModel;

@@ -21,7 +21,7 @@ namespace Palladium.Views.FixedAssets
 	{
 		#region Fields		
 		private readonly AssetViewModel _assetViewModel;
-		private double _depreciationAmount = 0;
+		private decimal _depreciationAmount = 0;
 		private AssetLocation _assetLocation;
 		private AssetUsage _assetUsage;
 		private AssetRepair _assetRepair;
@@ -113,23 +113,23 @@ namespace Palladium.Views.FixedAssets
 					GridSummaryItem item = e.Item as GridSummaryItem;
 					if (item.FieldName == "decOtherValue1")
 					{
-						e.TotalValue = _depreciationAmount + Convert.ToDouble(nudOpeningAccumulatedDepreciation1.EditValue);
+						e.TotalValue = _depreciationAmount + Convert.ToDecimal(nudOpeningAccumulatedDepreciation1.EditValue);
 					}
 					else if (item.FieldName == "decOtherValue2")
 					{
-						e.TotalValue = _depreciationAmount + Convert.ToDouble(nudOpeningAccumulatedDepreciation2.EditValue);
+						e.TotalValue = _depreciationAmount + Convert.ToDecimal(nudOpeningAccumulatedDepreciation2.EditValue);
 					}
 					else if (item.FieldName == "decOtherValue3")
 					{
-						e.TotalValue = _depreciationAmount + Convert.ToDouble(nudOpeningAccumulatedDepreciation3.EditValue);
+						e.TotalValue = _depreciationAmount + Convert.ToDecimal(nudOpeningAccumulatedDepreciation3.EditValue);
 					}
 					else if (item.FieldName == "decOtherValue4")
 					{
-						e.TotalValue = _depreciationAmount + Convert.ToDouble(nudOpeningAccumulatedDepreciation4.EditValue);
+						e.TotalValue = _depreciationAmount + Convert.ToDecimal(nudOpeningAccumulatedDepreciation4.EditValue);
 					}
 					else if (item.FieldName == "decOtherValue5")
 					{
-						e.TotalValue = _depreciationAmount + Convert.ToDouble(nudOpeningAccumulatedDepreciation5.EditValue);
+						e.TotalValue = _depreciationAmount + Convert.ToDecimal(nudOpeningAccumulatedDepreciation5.EditValue);
 					}
 				}
 			}

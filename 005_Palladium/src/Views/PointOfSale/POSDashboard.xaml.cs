@@ -1658,7 +1658,7 @@ namespace Palladium.Views.PointOfSale
                     // The lot number is set and validated before the quantity, because
                     // AfterEditForQuantity runs on the row the number edit has already processed.
                     serialNumberViewModel.SerialNumbersItemEntities[0].SerialNumber = _posDashboardViewModel._bCLotNumber;
-                    serialNumberViewModel.SerialNumberAfterEdit();
+                    serialNumberViewModel.SerialNumberAfterEdit(true);
                     serialNumberViewModel.SerialNumbersItemEntities[0].Quantity = Convert.ToDecimal(_posDashboardViewModel._bCQuantity);
                     serialNumberViewModel.AfterEditForQuantity(false);
                     if (serialNumberViewModel.isPOSBarcodeScanSuccess)

@@ -303,7 +303,7 @@ namespace Palladium.Views.Workshop
         {
             Label lblMessage = new Label();
 
-            lblMessage.Content = Shared.SystemVariables.NoFieldsMessageForSIT;
+            lblMessage.Content = Palladium.Common.Shared.SystemVariables.NoFieldsMessageForSIT;
             lblMessage.HorizontalAlignment = HorizontalAlignment.Center;
             lblMessage.Margin = new Thickness(0, 40, 0, 0);
             lblMessage.FontFamily = new System.Windows.Media.FontFamily("Segoe UI");

@@ -326,9 +326,9 @@ namespace Palladium.ViewModels.AccountPayable.Reports
             try
             {
 
-                // The date is sent as a 14-character string in yyyyMMddhhmmss form, built from
+                // The date is sent as a 14-character string in yyyyMMddHHmmss form, built from
                 // StartDate with its time part.
-                getPurchasesData = kenyaTaxHelper.KenyaReportGetPurchasesDetails(StartDate.ToString("yyyyMMddhhmmss"));
+                getPurchasesData = kenyaTaxHelper.KenyaReportGetPurchasesDetails(StartDate.ToString("yyyyMMddHHmmss"));
 
                 if (getPurchasesData != null)
                 {
@@ -509,7 +509,7 @@ namespace Palladium.ViewModels.AccountPayable.Reports
                 // The purchases are fetched again here rather than reused from the grid load. The
                 // report reflects what the service returns at the moment of the click, for the
                 // same StartDate.
-                getPurchasesData = kenyaTaxHelper.KenyaReportGetPurchasesDetails(StartDate.ToString("yyyyMMddhhmmss"));
+                getPurchasesData = kenyaTaxHelper.KenyaReportGetPurchasesDetails(StartDate.ToString("yyyyMMddHHmmss"));
 
                 // Invoices are matched to the chosen vendors by supplier TIN. An empty vendor list
                 // matches no invoices.

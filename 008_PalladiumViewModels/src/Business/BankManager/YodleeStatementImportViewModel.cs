@@ -16,7 +16,6 @@ using GalaSoft.MvvmLight.Command;
 using Palladium.BusinessService.Business.BankManager;
 using Palladium.DataAccess.Repository.Business;
 using Palladium.DataAccess.Repository.Business.BankManager;
-using Palladium.DataAccess.Repository.Business.BackOffice;
 using Palladium.CustomControls;
 using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
@@ -885,7 +884,7 @@ namespace Palladium.ViewModels.Business.BankManager
             if (lastImport != null)
             {
                 LastStatementDate = Convert.ToString(lastImport.TransactionDate);
-                LastTransactionDate = lastImport.TransactionDate.ToString("dd MMM yyyy");
+                LastTransactionDate = lastImport.TransactionDate?.ToString("dd MMM yyyy");
                 // The later of the in-memory sync time and the row's retrieval date is shown, so a
                 // sync that found nothing still updates the date.
                 var lastSyncAt = _latestSuccessfulSyncDate.HasValue
@@ -1120,7 +1119,7 @@ namespace Palladium.ViewModels.Business.BankManager
                                 cancellationToken);
 
                             if (page != null)
-                                transactionsToImport.AddRange((page.transaction ?? Enumerable.Empty<ViewModels.YodleeIntegrationService.Transaction>())
+                                transactionsToImport.AddRange((page.transaction ?? Enumerable.Empty<Palladium.ViewModels.YodleeIntegrationService.Transaction>())
                                     .Select(YodleeStatementTransactionMapper.Map));
                         }
 
@@ -1304,16 +1303,15 @@ namespace Palladium.ViewModels.Business.BankManager
                             _savedConfigurationCheckpoint.IdBank.ToString(),
                             _savedConfigurationCheckpoint.ProviderAccountId,
                             message => SyncStatusMessage = message,
-                            usePollingFallback: true,
+                            waitForCatalogReadiness: true,
                             cancellationToken: token,
-                            hideLoader: isActive => ShowProgressBar = !isActive)
+                            reportUserInputState: isActive => ShowProgressBar = !isActive)
                         : integrationViewModel.ProcessBankLinkWithYodleeAsync(
                             _savedConfigurationCheckpoint.IdBank.ToString(),
                             message => SyncStatusMessage = message,
-                            usePollingFallback: true,
+                            waitForCatalogReadiness: true,
                             cancellationToken: token,
-                            refreshID: false,
-                            hideLoader: isActive => ShowProgressBar = !isActive)),
+                            reportUserInputState: isActive => ShowProgressBar = !isActive)),
                 cancellationToken);
 
             // A null result means verification was cancelled or is still pending, which the caller

@@ -18,6 +18,7 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel
     using Palladium.Common.Helpers;
     using System.Windows.Forms;
     using System.Threading;
+    using InvalidUserOperationException = Palladium.Common.Helpers.InvalidUserOperationException;
 
     /// <summary>
     /// ContractBillImportExportViewModel

@@ -2075,14 +2075,14 @@ namespace Palladium.ViewModels.ViewModels.Warehouse
                     _isCheck = true;
                     _invBinExt.UserName = CommonProperties.PL_oCurrentUser.UserName;
                 }
-                var _invExtBins = await _commonAccessDB.BinExt_Search(_invBin: _invBinExt, userName: string.Empty);
+                var _invExtBins = await _commonAccessDB.BinExt_Search(_invBinExt, string.Empty);
                 _invBinExtTemp = new List<InvExtBinEntity>(_invExtBins);
                 if (PLCommon.PL_BinAllow && _invBinExtTemp.Count == 0)
                 {
                     if (_isCheck)
                     {
                         _invBinExt.UserName = string.Empty;
-                        _invExtBins = await _commonAccessDB.BinExt_Search(_invBin: _invBinExt, userName: string.Empty);
+                        _invExtBins = await _commonAccessDB.BinExt_Search(_invBinExt, string.Empty);
                         _invBinExtTemp = new List<InvExtBinEntity>(_invExtBins);
 
                         if (_invBinExtTemp.Count > 0)

@@ -2,7 +2,6 @@ using Palladium.BusinessService.Business.BankManager;
 using Palladium.Common;
 using Palladium.Common.Enums;
 using Palladium.Common.Services;
-using Palladium.DataAccess.ExceptionHandling;
 using Palladium.Entities.Yodlee;
 using System;
 using System.Collections.Generic;

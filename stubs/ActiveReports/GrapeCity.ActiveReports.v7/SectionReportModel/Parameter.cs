@@ -11,7 +11,7 @@ namespace GrapeCity.ActiveReports.SectionReportModel
     {
         public enum DataType { String, Date, DateTime, Boolean, Default }
 
-        private object _value;
+        private string _value;
         private bool _valueSet;
 
         public string Key { get; set; } = "";
@@ -23,7 +23,7 @@ namespace GrapeCity.ActiveReports.SectionReportModel
         public object Tag { get; set; }
 
         /// <summary>The value given by the program; the default value until one is given.</summary>
-        public object Value
+        public string Value
         {
             get => _valueSet ? _value : DefaultValue;
             set { _value = value; _valueSet = true; }

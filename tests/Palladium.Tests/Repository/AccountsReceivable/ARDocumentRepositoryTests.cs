@@ -20,6 +20,7 @@ namespace Palladium.Tests.Repository.AccountsReceivable
                 "INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('C1', 'Customer one'), ('C2', 'Customer two');" +
                 "INSERT INTO tblCustTrans (lngCustTrID, strCustName, strInvDocID, dteJournalDate, dteDueDate, intTransType, decInvAmount, bitSettled) VALUES " +
                 "(1, 'C1', 'INV1', '2026-03-20', '2026-04-19', 1, 100, 0), (2, 'C1', 'INV2', '2026-01-15', '2026-02-14', 1, 250, 0), (3, 'C2', 'INV3', '2026-03-01', '2026-03-31', 1, 80, 1);" +
+                "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName, strTerm) VALUES ('INV1', 'C1', '30 Days'), ('INV2', 'C1', '30 Days');" +
                 "INSERT INTO tblCustTransDT (lngCustTrID, dteJournalDate, decAmount, intTransType, bitReversed) VALUES (1, '2026-03-20', 100, 1, 0), (2, '2026-01-15', 250, 1, 0), (2, '2026-02-01', -50, 2, 0), (3, '2026-03-01', 80, 1, 0), (3, '2026-03-05', -80, 2, 0)", cn))
             {
                 cn.Open();
@@ -35,17 +36,19 @@ namespace Palladium.Tests.Repository.AccountsReceivable
             Assert.Equal("C1", c1.CustName);
             Assert.Equal(300m, c1.TotalDue);
             Assert.Equal(100, c1.Current);
-            Assert.Equal("200.00", c1.Period3);
+            Assert.Equal(200m, c1.Period3);
         }
 
         [Fact]
-        public async Task DocumentInfoShowsOnlyTheInvoicesPastTheirDueDate()
+        public async Task DocumentInfoSplitsWhatIsOwingIntoCurrentAndOverdue()
         {
-            var overdue = (await new SalesDocInfoDB().GetOverdueInvoices("C1", new DateTime(2026, 4, 1), false)).ToList();
-            var inv2 = Assert.Single(overdue);
-            Assert.Equal("INV2", inv2.Document);
-            Assert.Equal(46, inv2.Overdue);
-            Assert.Equal(200, inv2.AmountDue);
+            var open = (await new SalesDocInfoDB().GetOverdueInvoices("C1", new DateTime(2026, 4, 1), false)).ToList();
+            Assert.Equal(new[] { "INV1", "INV2" }, open.Select(d => d.Document));
+            Assert.Equal(100m, open[0].CurrentDue);
+            Assert.Equal(0m, open[0].Overdue);
+            Assert.Equal(250m, open[1].Total);
+            Assert.Equal(200m, open[1].AmountDue);
+            Assert.Equal(200m, open[1].Overdue);
         }
 
         [Fact]

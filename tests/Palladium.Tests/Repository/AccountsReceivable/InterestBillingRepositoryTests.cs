@@ -47,7 +47,7 @@ namespace Palladium.Tests.Repository.AccountsReceivable
             Assert.Equal(15m, item.InterestAmount);
 
             await db.UpdateInvFromInterestBilling(new IntBillTrackingEntity { CustName = "C1", DocNumber = "INV9", IntRunDate = new DateTime(2026, 3, 2), IntTotal = 15m, TaxCode = "E", PartNumber = "INTEREST", UserName = "ANN",
-                IntBillTrackingDTEntityList = new System.Collections.Generic.List<IntBillTrackingDTEntity> { new IntBillTrackingDTEntity { DocNumber = "INV1", DocAmount = 1000m, IntDays = "30", IntAmtIncl = 15m } } });
+                IntBillTrackingDTEntityList = new System.Collections.Generic.List<IntBillTrackingDTEntity> { new IntBillTrackingDTEntity { DocNumber = "INV1", DocAmount = 1000m, IntDays = 30, IntAmtIncl = 15m } } });
             Assert.Equal(1, await db.GetRecCount(new DateTime(2026, 3, 1)));
             Assert.Equal("E", (await db.GetTaxCodeForUser("ANN")).TaxCode);
         }

@@ -25,7 +25,7 @@ namespace Palladium.Tests.Repository.AccountsReceivable
         {
             var db = new SalesPersonsDB();
             await db.InsertToSalesPerson(new SalesPersonEntity { SalesName = "ANN", City = "Durban" }, new SalesPersonsTEntity { Period1 = 1000m },
-                new CustomSalesPersonFEntity[0], new[] { new SalesPersonsCommissionEntity { ValueFrom = "0", ValueTo = "500", DiscPerc = 5m }, new SalesPersonsCommissionEntity { ValueFrom = "500", ValueTo = "", DiscPerc = 10m } });
+                new CustomSalesPersonFEntity[0], new[] { new SalesPersonsCommissionEntity { ValueFrom = 0m, ValueTo = 500m, DiscPerc = 5m }, new SalesPersonsCommissionEntity { ValueFrom = 500m, ValueTo = 0m, DiscPerc = 10m } });
             await Assert.ThrowsAsync<InvalidUserOperationException>(() => db.InsertToSalesPerson(new SalesPersonEntity { SalesName = "ANN" }, null, null, null));
             using (var cn = new SqlConnection(_cnnString))
             using (var cmd = new SqlCommand("INSERT INTO tblInvoiceDoc (strInvDocID, strSalesName, strCustName, dteJournalDate, decSubTotal) VALUES ('INV1', 'ANN', 'C1', '2026-03-10', 800);" +
@@ -36,7 +36,7 @@ namespace Palladium.Tests.Repository.AccountsReceivable
             }
 
             await db.UpdateToSalesPerson(new SalesPersonEntity { SalesName = "ANNE", OldSalesName = "ANN", City = "Durban" }, new SalesPersonsTEntity { Period1 = 1000m }, null,
-                new[] { new SalesPersonsCommissionEntity { ValueFrom = "0", ValueTo = "500", DiscPerc = 5m }, new SalesPersonsCommissionEntity { ValueFrom = "500", ValueTo = "", DiscPerc = 10m } });
+                new[] { new SalesPersonsCommissionEntity { ValueFrom = 0m, ValueTo = 500m, DiscPerc = 5m }, new SalesPersonsCommissionEntity { ValueFrom = 500m, ValueTo = 0m, DiscPerc = 10m } });
             Assert.Equal("Durban", (await db.GetSalesPersonDetails("ANNE")).City);
             Assert.Equal(1000m, (await db.GetSalesPersonTargetDetails("ANNE")).Period1);
 

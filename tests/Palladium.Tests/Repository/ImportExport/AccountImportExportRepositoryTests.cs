@@ -27,7 +27,7 @@ namespace Palladium.Tests.Repository.ImportExport
             var months = db.GetFinancialMonths().Split(',').Select((m, i) => Tuple.Create(m, i + 1)).ToList();
             Assert.Equal("March", months[2].Item1);
             var grid = new List<Tuple<string, int>> { Tuple.Create("March", 1) };
-            var account = new AccountImportExportEntity { GLNumber = "4000", Description = "Sales", AccType = 4, AccClass = 40, Period1 = 250m };
+            var account = new AccountImportExportEntity { GLNumber = "4000", Description = "Sales", AccType = "4", AccClass = 40, Period1 = 250m };
 
             Assert.Equal("Success: 1", await db.ImportAccounts(account, "DKK", grid, months));
             account.Description = "Sales of goods";

@@ -61,7 +61,7 @@ namespace Palladium.Tests.Repository.Pickers
             Assert.True(issued.JournalID > 0);
             Assert.Equal(8m, Value("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'OIL'"));
             Assert.Equal(100m, Value("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1300'"));
-            Assert.Equal(new[] { ("OIL", 4m, (decimal?)2m) }, (await db.GetProcessDocDTDataForRequisition("PJB1")).Select(l => (l.PartNumber, l.JobQty, l.PostedQty)));
+            Assert.Equal(new[] { ("OIL", 4m, 2m) }, (await db.GetProcessDocDTDataForRequisition("PJB1")).Select(l => (l.PartNumber, l.JobQty, l.PostedQty)));
             Assert.Equal("IR000001", (await db.GetLatestIRnumberByProcessJob("PJB1")).WIPDocID);
             Assert.Equal(issued.JournalID, await db.GetJournalIdFromCodeInvReq("IR000001"));
             Assert.Equal(2, (await new CreateQuotationDB().GetNextDocNumberNumber()).IRNumber);

@@ -27,13 +27,12 @@ namespace Palladium.ViewModels.AccountsReceivable
         #region Save Custumer Methods
 
         /// <summary>
-        /// Adds a new customer from the form. Returns false when validation fails or the add
-        /// throws. Otherwise it returns true even if the data layer reports zero rows, in which
-        /// case no message is shown and the form is not reset.
+        /// Adds a new customer from the form through the screen's save (ExecuteAddUpdateCmd). Returns
+        /// false when the screen's checks have not enabled OK or the save fails.
         /// </summary>
         public async Task<bool> SaveAddCommonDetails()
         {
-            if (!Validation())
+            if (!IsOKButtonEnabled)
             {
                 return false;
             }
@@ -54,18 +53,14 @@ namespace Palladium.ViewModels.AccountsReceivable
            
             try
             {
-                var result = await _customerReceivablesDB.AddSingleContactCustomer(PrepareCustomerEntity(), AssociatedActivesEntity);
+                var result = await ExecuteAddUpdateCmd();
 
-                // The success message reads CustomerNumber, so it has to run before ClearForm
-                // empties that field. The tab and address resets also run before the clear.
-                if (result > 0)
+                // A saved customer leaves an empty form for the next one.
+                if (result)
                 {
-                    ShowSucessMessage("Customer '" + CustomerNumber + "' added", "");
-                    OnGeneralClick();
-                    OnAddAddress();
                     ClearForm();
                 }
-                return true;
+                return result;
             }
             catch (Exception ex)
             {
@@ -309,13 +304,12 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         /// <summary>
-        /// Amends the current customer. It returns true whenever the update call does not throw;
-        /// the value the update returns is not checked. Navigation relies on this result to decide
-        /// whether to move on.
+        /// Amends the current customer through the screen's save (ExecuteAddUpdateCmd). Navigation
+        /// relies on this result to decide whether to move on.
         /// </summary>
         public async Task<bool> SaveEditCommonDetails()
         {
-            if (!Validation())
+            if (!IsOKButtonEnabled)
             {
                 return false;
             }
@@ -329,9 +323,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 
 
-                 var x = await _customerReceivablesDB.UpdateSingleCustomerContact(PrepareCustomerEntity());
-                 ShowSucessMessage(Globalization.CustomerAmend, string.Empty);
-                 return true;
+                 return await ExecuteAddUpdateCmd();
                
             }
             catch (Exception ex)

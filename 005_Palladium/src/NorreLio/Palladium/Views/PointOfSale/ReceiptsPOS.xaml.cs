@@ -22,6 +22,7 @@ using Palladium.ViewModels.AccountsReceivable;
 using Palladium.ViewModels.PointOfSale;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.ViewModels.HelperClasses.CashGuardIntegration;
+using Palladium.PointOfSale;
 
 #endregion
 

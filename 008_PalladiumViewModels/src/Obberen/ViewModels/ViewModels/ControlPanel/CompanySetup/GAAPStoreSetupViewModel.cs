@@ -634,13 +634,13 @@ namespace Palladium.ViewModels.ViewModels.ControlPanel.CompanySetup
                     // The endpoint, API key and node are decrypted only when EDI is enabled.
                     // Otherwise they are shown as empty, whatever is stored.
                     EndpointURL = IsEDIIntegration
-                        ? EncryptionHelper.DecryptString(gaapStoreEntity.EndpointURL, Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
+                        ? EncryptionHelper.DecryptString(gaapStoreEntity.EndpointURL, global::Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
                         : string.Empty;
                     APIKey = IsEDIIntegration
-                        ? EncryptionHelper.DecryptString(gaapStoreEntity.APIKey, Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
+                        ? EncryptionHelper.DecryptString(gaapStoreEntity.APIKey, global::Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
                         : string.Empty;
                     Node = IsEDIIntegration
-                        ? EncryptionHelper.DecryptString(gaapStoreEntity.StoreEDICode, Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
+                        ? EncryptionHelper.DecryptString(gaapStoreEntity.StoreEDICode, global::Palladium.Common.Shared.SystemVariables.PL_EncryptKeyOwnership)
                         : string.Empty;
                     IsInactive = gaapStoreEntity.IsInactive;
                     Comment = gaapStoreEntity.Comment == null ? string.Empty : gaapStoreEntity.Comment;
