@@ -149,13 +149,13 @@ namespace Palladium.BusinessService
 
         /// <summary>
         /// The optional field labels of the module as Doc1.. and their required flags as Rec1..: 0 sales
-        /// documents (strRecDoc/bitRecDoc), 2 vendors (strPay/bitPay), 3 and 4 customers (strRec/bitRec);
-        /// any other the six inventory labels (strInv).
+        /// documents (strRecDoc/bitRecDoc), 2 vendors (strPay/bitPay), 3 purchase documents
+        /// (strPayDoc/bitPayDoc), 4 customers (strRec/bitRec); any other the six inventory labels (strInv).
         /// </summary>
         public OptionFieldsEntity GetOptionFields(int moduleType)
         {
-            string label = moduleType == 0 ? "RecDoc" : moduleType == 2 ? "Pay" : moduleType == 3 || moduleType == 4 ? "Rec" : null;
-            int count = moduleType == 0 ? 14 : moduleType == 2 ? 12 : 18;
+            string label = moduleType == 0 ? "RecDoc" : moduleType == 2 ? "Pay" : moduleType == 3 ? "PayDoc" : moduleType == 4 ? "Rec" : null;
+            int count = moduleType == 0 ? 14 : moduleType == 4 ? 18 : 12;
             if (label == null) return Single<OptionFieldsEntity>("SELECT strInv1, strInv2, strInv3, strInv4, strInv5, strInv6 FROM tblOptFields");
             return Single<OptionFieldsEntity>("SELECT " + string.Join(", ", Enumerable.Range(1, count).Select(i => $"str{label}{i} AS Doc{i}, ISNULL(bit{label}{i}, 0) AS Rec{i}")) + " FROM tblOptFields");
         }

@@ -2497,8 +2497,8 @@ namespace Palladium.Entities
 
     public partial class CustTransEntity : BaseEntity
     {
-        private int _salesOrder;
-        public int SalesOrder { get => _salesOrder; set => Set(ref _salesOrder, value); }
+        private string _salesOrder;
+        public string SalesOrder { get => _salesOrder; set => Set(ref _salesOrder, value); }
         private DateTime _dueDate;
         public DateTime DueDate { get => _dueDate; set => Set(ref _dueDate, value); }
         private DateTime? _journalDate;
@@ -2525,8 +2525,8 @@ namespace Palladium.Entities
         public decimal Exchange { get => _exchange; set => Set(ref _exchange, value); }
         private decimal _total;
         public decimal Total { get => _total; set => Set(ref _total, value); }
-        private int _current;
-        public int Current { get => _current; set => Set(ref _current, value); }
+        private decimal _current;
+        public decimal Current { get => _current; set => Set(ref _current, value); }
         private decimal _period2Value;
         public decimal Period2Value { get => _period2Value; set => Set(ref _period2Value, value); }
         private decimal _period3Value;
@@ -3307,6 +3307,8 @@ namespace Palladium.Entities
 
     public partial class CustomerPayEntity : BaseEntity
     {
+        private long _custPayID;
+        public long CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
         private DateTime _journalDate;
         public DateTime JournalDate { get => _journalDate; set => Set(ref _journalDate, value); }
         private int? _dept;

@@ -253,8 +253,8 @@ namespace Palladium.Entities
         public decimal MarkMargPercent { get => _markMargPercent; set => Set(ref _markMargPercent, value); }
         private int _salesPersonRequired;
         public int SalesPersonRequired { get => _salesPersonRequired; set => Set(ref _salesPersonRequired, value); }
-        private string _departmentRequired;
-        public string DepartmentRequired { get => _departmentRequired; set => Set(ref _departmentRequired, value); }
+        private int _departmentRequired;
+        public int DepartmentRequired { get => _departmentRequired; set => Set(ref _departmentRequired, value); }
         private bool _aRClearDocs;
         public bool ARClearDocs { get => _aRClearDocs; set => Set(ref _aRClearDocs, value); }
         private bool _autoProjects;
@@ -313,12 +313,12 @@ namespace Palladium.Entities
 
     public partial class DeliveryMethodRateBillingEntity : BaseEntity
     {
-        private decimal _from;
-        public decimal From { get => _from; set => Set(ref _from, value); }
-        private decimal _to;
-        public decimal To { get => _to; set => Set(ref _to, value); }
-        private decimal _amount;
-        public decimal Amount { get => _amount; set => Set(ref _amount, value); }
+        private decimal? _from;
+        public decimal? From { get => _from; set => Set(ref _from, value); }
+        private decimal? _to;
+        public decimal? To { get => _to; set => Set(ref _to, value); }
+        private decimal? _amount;
+        public decimal? Amount { get => _amount; set => Set(ref _amount, value); }
         private int _delMethodRateService;
         public int DelMethodRateService { get => _delMethodRateService; set => Set(ref _delMethodRateService, value); }
         private string _deliveryMethodRateBilling;
@@ -818,8 +818,8 @@ namespace Palladium.Entities
         public decimal Period5 { get => _period5; set => Set(ref _period5, value); }
         private decimal _totalDue;
         public decimal TotalDue { get => _totalDue; set => Set(ref _totalDue, value); }
-        private int _current;
-        public int Current { get => _current; set => Set(ref _current, value); }
+        private decimal _current;
+        public decimal Current { get => _current; set => Set(ref _current, value); }
         private string _custDesc;
         public string CustDesc { get => _custDesc; set => Set(ref _custDesc, value); }
     }
@@ -996,8 +996,8 @@ namespace Palladium.Entities
     {
         private string _transaction;
         public string Transaction { get => _transaction; set => Set(ref _transaction, value); }
-        private DateTime _date;
-        public DateTime Date { get => _date; set => Set(ref _date, value); }
+        private DateTime? _date;
+        public DateTime? Date { get => _date; set => Set(ref _date, value); }
         private decimal _balance;
         public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private decimal _credit;
@@ -1008,8 +1008,8 @@ namespace Palladium.Entities
         public string Document { get => _document; set => Set(ref _document, value); }
         private string _reference;
         public string Reference { get => _reference; set => Set(ref _reference, value); }
-        private long _custPayID;
-        public long CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
+        private string _custPayID;
+        public string CustPayID { get => _custPayID; set => Set(ref _custPayID, value); }
     }
 
     public partial class DisplayTrendsEntity : BaseEntity
@@ -1286,10 +1286,10 @@ namespace Palladium.Entities
         public decimal MarkUp { get => _markUp; set => Set(ref _markUp, value); }
         private string _vendName;
         public string VendName { get => _vendName; set => Set(ref _vendName, value); }
-        private int _containerItemID;
-        public int ContainerItemID { get => _containerItemID; set => Set(ref _containerItemID, value); }
-        private string _taxObj;
-        public string TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
+        private Guid? _containerItemID;
+        public Guid? ContainerItemID { get => _containerItemID; set => Set(ref _containerItemID, value); }
+        private object _taxObj;
+        public object TaxObj { get => _taxObj; set => Set(ref _taxObj, value); }
         private bool _isCurrencyDifferes;
         public bool IsCurrencyDifferes { get => _isCurrencyDifferes; set => Set(ref _isCurrencyDifferes, value); }
         private bool _isDiscountTax;
@@ -1336,8 +1336,8 @@ namespace Palladium.Entities
         public decimal Discount { get => _discount; set => Set(ref _discount, value); }
         private bool _isDelCost;
         public bool IsDelCost { get => _isDelCost; set => Set(ref _isDelCost, value); }
-        private int _upsellItemGuid;
-        public int UpsellItemGuid { get => _upsellItemGuid; set => Set(ref _upsellItemGuid, value); }
+        private Guid? _upsellItemGuid;
+        public Guid? UpsellItemGuid { get => _upsellItemGuid; set => Set(ref _upsellItemGuid, value); }
         private string _unit;
         public string Unit { get => _unit; set => Set(ref _unit, value); }
         private string _invField1;
@@ -1634,10 +1634,10 @@ namespace Palladium.Entities
         public decimal Balance { get => _balance; set => Set(ref _balance, value); }
         private int _period;
         public int Period { get => _period; set => Set(ref _period, value); }
-        private decimal _from;
-        public decimal From { get => _from; set => Set(ref _from, value); }
-        private string _to;
-        public string To { get => _to; set => Set(ref _to, value); }
+        private DateTime _from;
+        public DateTime From { get => _from; set => Set(ref _from, value); }
+        private DateTime _to;
+        public DateTime To { get => _to; set => Set(ref _to, value); }
         private decimal _earlySettlement;
         public decimal EarlySettlement { get => _earlySettlement; set => Set(ref _earlySettlement, value); }
     }

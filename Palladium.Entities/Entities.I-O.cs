@@ -4404,5 +4404,14 @@ namespace Palladium.Entities
         public string InvField6 { get => _invField6; set => Set(ref _invField6, value); }
         private string _vendName;
         public string VendName { get => _vendName; set => Set(ref _vendName, value); }
+        // the delivery-cost lines of a saved free-hand quote (tblOrderDocQDT)
+        private string _partNumber;
+        public string PartNumber { get => _partNumber; set => Set(ref _partNumber, value); }
+        private decimal _lineTotInc;
+        public decimal LineTotInc { get => _lineTotInc; set => Set(ref _lineTotInc, value); }
+        private string _taxCode;
+        public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
+        private int _billingMethod;
+        public int BillingMethod { get => _billingMethod; set => Set(ref _billingMethod, value); }
     }
 }

@@ -803,7 +803,7 @@ namespace Palladium.ViewModels
                 // An async void method cannot be awaited by the constructor, so any failure is
                 // handled here with the error dialog rather than reaching the caller. If the
                 // lookup returns null, every header keeps its placeholder.
-                OptionFieldsEntity optionFieldsEntity = await _commonAccessDB.GetOptionFields(3);
+                OptionFieldsEntity optionFieldsEntity = await _commonAccessDB.GetOptionFields(4);
 
                 if (optionFieldsEntity != null)
                 {

@@ -17,7 +17,7 @@ namespace Palladium.ViewModels
         /// user starts (isForced false) on a requisition with unrecorded lines asks first; answering
         /// No keeps the form and returns false.
         /// </summary>
-        private async Task<bool> ClearForm(bool isForced = true)
+        public async Task<bool> ClearForm(bool isForced = true)
         {
             if (!isForced && !IsPosted && InventoryRequisitionEntities != null
                 && InventoryRequisitionEntities.Any(line => !string.IsNullOrEmpty(line.PartNumber))

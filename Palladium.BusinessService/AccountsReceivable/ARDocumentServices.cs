@@ -204,7 +204,7 @@ namespace Palladium.BusinessService.AccountsReceivable
             foreach (var row in rows)
             {
                 double days = (asAt.Date - (row.JournalDate ?? asAt).Date).TotalDays;
-                if (days < p[0]) row.Current = (int)row.Total;
+                if (days < p[0]) row.Current = row.Total;
                 else if (days < p[1]) row.Period2Value = row.Total;
                 else if (days < p[2]) row.Period3Value = row.Total;
                 else row.Period4Value = row.Total;

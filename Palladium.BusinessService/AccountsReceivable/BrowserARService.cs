@@ -67,11 +67,27 @@ namespace Palladium.BusinessService.AccountsReceivable
             "T.intTransType AS TransType, T.decInvAmount AS InvAmount, T.decInvAmountF AS InvAmountF, T.strCurrency AS Currency, ISNULL(T.bitIsForeign, 0) AS IsForeign, T.decExchange AS Exchange, ISNULL(T.bitSettled, 0) AS Settled, T.strUserName AS UserName, " +
             "(SELECT ISNULL(SUM(D.decAmount), 0) FROM tblCustTransDT D WHERE D.lngCustTrID = T.lngCustTrID AND ISNULL(D.bitReversed, 0) = 0) AS Total";
 
-        /// <summary>The customer's documents of the type (0 all) owing, aged by days since their date over the company periods; documents paid after the date given count as owing.</summary>
+        /// <summary>
+        /// The customer's transaction lines up to the year end for the age analysis, as 001's customer
+        /// browser reads them: documents settled by the date given are left out; the document is the
+        /// receipt's source, the journal's number for journals (transType) or else the invoice (or,
+        /// for order-only rows, the order) number; open sales orders not yet posted follow with their
+        /// totals, due on their required date.
+        /// </summary>
         public IEnumerable<CustTransEntity> GetAgeAnalysisData(string customerNumber, int transType, DateTime currentYearEnds, DateTime includePaidInDate, bool isParameterAvailbale)
         {
-            var rows = new CollectionLettersService().GetCustomerCollectionLettersData(customerNumber, isParameterAvailbale ? includePaidInDate : DateTime.Today).ToList();
-            return rows.Where(r => transType == 0 || r.TransType == transType).ToList();
+            string Lines(string docColumn, string orderCondition) =>
+                "SELECT ISNULL(T1.strInvDepNumber, '') AS InvDepNumber, CASE ISNULL(T3.strSource, '') WHEN '' THEN CASE WHEN T1.intTransType = @SQintTransType THEN ISNULL(T1.strJEDocID, '') ELSE ISNULL(" + docColumn + ", '') END ELSE T3.strSource END AS SalesOrder, " +
+                "T2.dteJournalDate AS JournalDate, T1.intTransType AS TransType, T2.intTransType AS TransTypeDT, T2.decAmount AS InvAmount, T2.decAmountF AS InvAmountF, T1.dteDueDate AS DueDate " +
+                "FROM tblCustTrans T1 INNER JOIN tblCustTransDT T2 ON T1.lngCustTrID = T2.lngCustTrID LEFT JOIN tblCustPay T3 ON T2.lngCustPayID = T3.lngCustPayID " +
+                "WHERE T1.strCustName = @SQCustNumber AND T2.bitReversed = 0 AND " + orderCondition + " AND T2.dteJournalDate <= @SQYearEnd " +
+                "AND T2.lngCustTrID NOT IN (SELECT D.lngCustTrID FROM tblCustTransDT D WHERE D.bitReversed = 0 AND D.dteJournalDate <= @SQInvEndDate GROUP BY D.lngCustTrID HAVING SUM(D.decAmount) = 0 AND SUM(D.decAmountF) = 0)";
+            return Query<CustTransEntity>(Lines("T1.strInvDocID", "(T1.strOrdDocID IS NULL OR (T1.strInvDocID IS NOT NULL AND T1.strOrdDocID IS NOT NULL))") + " UNION ALL " +
+                Lines("T1.strOrdDocID", "T1.strOrdDocID IS NOT NULL AND T1.strInvDocID IS NULL") + " UNION ALL " +
+                "SELECT '' AS InvDepNumber, strOrdDocID AS SalesOrder, dteJournalDate AS JournalDate, 1 AS TransType, 1 AS TransTypeDT, decTotal AS InvAmount, decTotalF AS InvAmountF, dteRequired AS DueDate FROM tblOrderDoc " +
+                "WHERE intDocType = 1 AND bitCleared = 0 AND strCustName = @SQCustNumber AND strOrdDocID NOT IN (SELECT strOrdDocID FROM tblCustTrans WHERE strOrdDocID IS NOT NULL) AND dteJournalDate <= @SQYearEnd " +
+                "ORDER BY JournalDate, SalesOrder",
+                new { SQCustNumber = customerNumber, SQintTransType = transType, SQYearEnd = currentYearEnds.Date, SQInvEndDate = includePaidInDate.Date });
         }
 
         public IEnumerable<string> GetInvDocIDList(string customerNumber) => Values<string>("SELECT strInvDocID FROM tblInvoiceDoc WHERE strCustName = @SQCust ORDER BY strInvDocID", new { SQCust = customerNumber });
@@ -139,7 +155,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public InvoiceDocEntity GetHistoryTrans(string invoiceDocID) => Single<InvoiceDocEntity>("SELECT strInvDocID, ISNULL(bitHistoryTrans, 0) AS HistoryTrans, lngJourID, dteJournalDate FROM tblInvoiceDoc WHERE strInvDocID = @SQDoc", new { SQDoc = invoiceDocID });
 
-        public CustomerPayEntity GetCustPayID(string docNumber) => Single<CustomerPayEntity>("SELECT TOP 1 strSource AS Source, dteJournalDate AS JournalDate, decAmount AS Amount, strCustName AS CustName FROM tblCustPay WHERE strSource = @SQDoc", new { SQDoc = docNumber });
+        public CustomerPayEntity GetCustPayID(string docNumber) => Single<CustomerPayEntity>("SELECT TOP 1 lngCustPayID AS CustPayID, strSource AS Source, dteJournalDate AS JournalDate, decAmount AS Amount, strCustName AS CustName FROM tblCustPay WHERE strSource = @SQDoc", new { SQDoc = docNumber });
 
         public IEnumerable<CustomerInvoice> GetCustomerHistory(string customerNumber)
         {

@@ -34,7 +34,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public IEnumerable<OrderDocDTEntity> GetOrderDocQDT(string docNumber) => Query<OrderDocDTEntity>("SELECT * FROM tblOrderDocQDT WHERE strOrdDocID = @SQDoc ORDER BY intLineNo", new { SQDoc = docNumber });
 
-        public IEnumerable<OrderDocQDTEntity> FetchDeliveryCosts(string docNumber) => Query<OrderDocQDTEntity>("SELECT strPartDesc AS PartDesc, strUnit AS Unit, decLineTotInc AS PriceEaInc FROM tblOrderDocQDT WHERE strOrdDocID = @SQDoc AND ISNULL(bitDelCost, 0) = 1", new { SQDoc = docNumber });
+        public IEnumerable<OrderDocQDTEntity> FetchDeliveryCosts(string docNumber) => Query<OrderDocQDTEntity>("SELECT strPartNumber AS PartNumber, strPartDesc AS PartDesc, strUnit AS Unit, decLineTotInc AS PriceEaInc, decLineTotInc AS LineTotInc, strTaxCode AS TaxCode, ISNULL(intBillingMethod, 0) AS BillingMethod FROM tblOrderDocQDT WHERE strOrdDocID = @SQDoc AND ISNULL(bitDelCost, 0) = 1", new { SQDoc = docNumber });
 
         public string GetCurrencyCust(string custName) => Scalar<string>("SELECT strCurrency FROM tblCustomers WHERE strCustName = @SQName", new { SQName = custName });
         public string GetCurrencyVend(string vendorName) => Scalar<string>("SELECT strCurrency FROM tblVendors WHERE strVendName = @SQName", new { SQName = vendorName });

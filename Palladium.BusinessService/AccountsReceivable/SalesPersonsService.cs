@@ -135,7 +135,7 @@ namespace Palladium.BusinessService.AccountsReceivable
 
         public IEnumerable<SalesPersonsCommissionEntity> GetCommissionTargets(Guid ID)
         {
-            return Query<SalesPersonsCommissionEntity>("SELECT uID AS UID, intLineNo AS [LineNo], NULLIF(strValueFrom, '') AS ValueFrom, NULLIF(strValueTo, '') AS ValueTo, NULLIF(strValueFrom, '') AS OldValueFrom, NULLIF(strValueTo, '') AS OldValueTo, decDiscPerc AS DiscPerc FROM tblSalesPersonsCommission WHERE uID = @SQID ORDER BY intLineNo", new { SQID = ID });
+            return Query<SalesPersonsCommissionEntity>("SELECT uID AS UID, intLineNo AS [LineNo], CAST(NULLIF(strValueFrom, '') AS decimal(19,4)) AS ValueFrom, CAST(NULLIF(strValueTo, '') AS decimal(19,4)) AS ValueTo, CAST(NULLIF(strValueFrom, '') AS decimal(19,4)) AS OldValueFrom, CAST(NULLIF(strValueTo, '') AS decimal(19,4)) AS OldValueTo, decDiscPerc AS DiscPerc FROM tblSalesPersonsCommission WHERE uID = @SQID ORDER BY intLineNo", new { SQID = ID });
         }
 
         public bool GetARSalesPersonLevel() => Scalar<bool>("SELECT TOP 1 ISNULL(bitARSalesPersonLevel, 0) FROM tblCoOpts");

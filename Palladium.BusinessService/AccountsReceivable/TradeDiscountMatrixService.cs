@@ -28,8 +28,8 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// <summary>The periods' lines with the items' descriptions; the old values are those stored (the screen tracks changes against them).</summary>
         public IEnumerable<TradeDiscountInv> GetTradeDiscountInv()
         {
-            return Query<TradeDiscountInv>("SELECT D.uidMatrixID AS MatrixID, D.intLineNo AS [LineNo], D.strPartNumber, D.intType AS [Type], D.decDiscPerc AS DiscPerc, CAST(D.decValueFROM AS nvarchar(50)) AS ValueFrom, CAST(D.decValueTo AS nvarchar(50)) AS ValueTo, " +
-                "CAST(D.decValueFROM AS nvarchar(50)) AS OldValueFrom, CAST(D.decValueTo AS nvarchar(50)) AS OldValueTo, CAST(D.decDiscPerc AS nvarchar(50)) AS OldDiscPerc, I.strDesc AS [Desc], I.strCategory AS Category " +
+            return Query<TradeDiscountInv>("SELECT D.uidMatrixID AS MatrixID, D.intLineNo AS [LineNo], D.strPartNumber, D.intType AS [Type], D.decDiscPerc AS DiscPerc, D.decValueFROM AS ValueFrom, D.decValueTo AS ValueTo, " +
+                "D.decValueFROM AS OldValueFrom, D.decValueTo AS OldValueTo, D.decDiscPerc AS OldDiscPerc, I.strDesc AS [Desc], I.strCategory AS Category " +
                 "FROM tblTradeDiscMatrixTypesDT D LEFT JOIN tblInv I ON I.strPartNumber = D.strPartNumber ORDER BY D.intLineNo");
         }
 

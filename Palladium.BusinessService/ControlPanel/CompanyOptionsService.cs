@@ -50,11 +50,13 @@ namespace Palladium.BusinessService.ControlPanel
 
         public IEnumerable<OptLineFieldListEntity> GetAllOptLineFieldLists() => Query<OptLineFieldListEntity>("SELECT * FROM tblOptLineFieldLists ORDER BY intModule, strField, strValue");
 
-        public IEnumerable<CRMNotificationEntiry> GetAllCRMNotificationFieldLists() => Query<CRMNotificationEntiry>("SELECT * FROM tblCoOptsN");
+        public IEnumerable<CRMNotificationEntiry> GetAllCRMNotificationFieldLists() => Query<CRMNotificationEntiry>("SELECT * FROM tblCRMNotificationSettings");
 
         public string GetAllCRMNotificationFieldUpdate(CRMNotificationEntiry cRMNotificationEntiry)
         {
-            using (var db = Open()) db.UpdateAll("tblCoOptsN", cRMNotificationEntiry);
+            using (var db = Open())
+                if (db.UpdateAll("tblCRMNotificationSettings", cRMNotificationEntiry) == 0)
+                    db.Insert("tblCRMNotificationSettings", cRMNotificationEntiry);
             return Success;
         }
 

@@ -21,7 +21,7 @@ namespace Palladium.BusinessService.Inventory
                 "(SELECT TOP 1 lngJourID FROM tblJournal WHERE strSource = tblInvTrfDoc.strTrfDocID ORDER BY lngJourID DESC) AS JournalID FROM tblInvTrfDoc WHERE strTrfDocID = @SQDocNumber", new { SQDocNumber = docNumber });
 
         public IEnumerable<InvTransferDocDTEntity> GetInventoryTransferDocDTByDocNumber(string docNumber) =>
-            Query<InvTransferDocDTEntity>("SELECT D.intLineNo AS LineNumber, D.strPartNumber AS PartNumber, I.strDesc AS Description, D.decQty AS Qty, D.decUnitCost AS UnitCost, D.decAmount AS Amount, ISNULL(I.bitInvSerialType, 0) AS IsSerialType, ISNULL(S.bitMethod, 0) AS IsMethod, ISNULL(S.intType, 0) AS SerialLotType " +
+            Query<InvTransferDocDTEntity>("SELECT D.intLineNo AS LineNumber, D.strPartNumber AS PartNumber, I.strDesc AS Description, D.decQty AS Qty, D.decUnitCost AS UnitCost, D.decAmount AS Amount, ISNULL(I.bitInvSerialType, 0) AS IsSerialType, ISNULL(S.bitMethod, 0) AS IsMethod " +
                 "FROM tblInvTrfDocDT D INNER JOIN tblInv I ON I.strPartNumber = D.strPartNumber LEFT JOIN tblInvSerialTypes S ON S.strInvSerialType = I.strInvSerialType WHERE D.strTrfDocID = @SQDocNumber ORDER BY D.intLineNo", new { SQDocNumber = docNumber });
 
         public IEnumerable<SerialNumberEntity> GetInvTransferDocSerialDataByDocNumber(string docNumber, int lineNo) =>

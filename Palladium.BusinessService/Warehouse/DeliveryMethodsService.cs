@@ -22,8 +22,8 @@ namespace Palladium.BusinessService.Warehouse
         /// <summary>The method's rates, each band of a rate a row (as 001's sales import reads them).</summary>
         public IEnumerable<DisplayDeliveryMethodRateServicesAndBillingEntity> GetRateServicesAndBillingDeliveryMethods(string selectedDelMethod)
         {
-            return Query<DisplayDeliveryMethodRateServicesAndBillingEntity>("SELECT S.strPartNumber, S.intBillingMethod AS BillingMethods, S.strTaxCode, S.decMinCharge, S.intDeliveryRateType, CAST(S.intDelMethodRateService AS nvarchar(20)) AS DelMethodRateService, I.strDesc AS Description, " +
-                "CAST(B.intDeliveryMethodRateBilling AS nvarchar(20)) AS DeliveryMethodRateBilling, B.decFrom, CAST(B.decTo AS nvarchar(50)) AS [To], B.decAmount " +
+            return Query<DisplayDeliveryMethodRateServicesAndBillingEntity>("SELECT S.strPartNumber, S.intBillingMethod AS BillingMethods, S.strTaxCode, S.decMinCharge, S.intDeliveryRateType, S.intDelMethodRateService AS DelMethodRateService, I.strDesc AS Description, " +
+                "CAST(B.intDeliveryMethodRateBilling AS nvarchar(20)) AS DeliveryMethodRateBilling, B.decFrom, B.decTo AS [To], B.decAmount " +
                 "FROM tblDeliveryMethodRatesServices S LEFT JOIN tblDeliveryMethodRateBilling B ON B.intDelMethodRateService = S.intDelMethodRateService LEFT JOIN tblInv I ON I.strPartNumber = S.strPartNumber " +
                 "WHERE S.strDelMethodCode = @SQCode ORDER BY S.strPartNumber, B.decFrom", new { SQCode = selectedDelMethod });
         }

@@ -219,4 +219,27 @@ namespace Palladium.Common.Enums
     {
         public const int Bundle = 17;
     }
+
+    /// <summary>The optional-field set a free-hand quote's auto-complete values belong to (the AR documents' set, 2).</summary>
+    public enum ModuleEnum
+    {
+        Freehand = 2
+    }
+
+    public enum OptFieldTypesEnum
+    {
+        FreehandQUSalesOrder = 2
+    }
+
+    /// <summary>The document an authorisation row tracks (AR 0, as AuthDocTypeEnum).</summary>
+    public enum TransactionDocType
+    {
+        SICredit = 0
+    }
+
+    /// <summary>What an authorisation row records (an adjustment, as TypeOfChange.ADJUSTMENT).</summary>
+    public enum AdjustmentType
+    {
+        Adjustment = 4
+    }
 }

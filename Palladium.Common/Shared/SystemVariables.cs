@@ -400,6 +400,8 @@ namespace Palladium.Common.Shared
         public const string MassNotZero = "Mass not zero: {0}.";
         public static decimal MaxDiscInventory { get; set; } = 100m;
         public static decimal MaximumPrice { get; set; } = 999999999.99m;
+        public static EmployeeLimits CurrentEmployee { get; set; } = new EmployeeLimits();
+        public static SysDataTable SysData { get; } = new SysDataTable();
         public const string MessageCannotbeBlank = "{0} cannot be blank.";
         public const string MessageForAvailableQuantity = "{0} {1}: only {2} available.";
         public const string MessageForNagativeQuantity = "The quantity cannot be negative.";

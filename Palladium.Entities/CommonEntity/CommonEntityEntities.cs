@@ -43,10 +43,10 @@ namespace Palladium.Entities.CommonEntity
         public List<DeliveryCostsEntity> DeliveryCostList { get => _deliveryCostList; set => Set(ref _deliveryCostList, value); }
         private List<SalesEntity> _salesEntities;
         public List<SalesEntity> SalesEntities { get => _salesEntities; set => Set(ref _salesEntities, value); }
-        private string _freehandEntities;
-        public string FreehandEntities { get => _freehandEntities; set => Set(ref _freehandEntities, value); }
-        private string _customerExemptions;
-        public string CustomerExemptions { get => _customerExemptions; set => Set(ref _customerExemptions, value); }
+        private List<FreehandQuotesEntity> _freehandEntities;
+        public List<FreehandQuotesEntity> FreehandEntities { get => _freehandEntities; set => Set(ref _freehandEntities, value); }
+        private NorreLio.Palladium.Common.Tax.clTaxExemptions _customerExemptions;
+        public NorreLio.Palladium.Common.Tax.clTaxExemptions CustomerExemptions { get => _customerExemptions; set => Set(ref _customerExemptions, value); }
     }
 
     public partial class ContractPriceEntity : BaseEntity

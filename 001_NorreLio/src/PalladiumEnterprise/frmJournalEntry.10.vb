@@ -1,4 +1,4 @@
-Imports System.EventHandler
+Imports System
 Imports NorreLio.Palladium.Controls
 Imports Palladium.DAL
 Imports C1.Win.C1FlexGrid

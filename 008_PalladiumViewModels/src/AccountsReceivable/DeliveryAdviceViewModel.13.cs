@@ -46,6 +46,15 @@ namespace Palladium.ViewModels.AccountsReceivable
             StockQty = 11,
             [Description("SerialOrLot")]
             SerialOrLot = 12,
+            // the further columns the view's editor gate names (the grid's bin column is "Bin")
+            [Description("DocNumber")]
+            DOCNUMBER = 13,
+            [Description("Notes")]
+            NOTES = 14,
+            [Description("Item")]
+            ITEM = 15,
+            [Description("Bin")]
+            BIN = 16,
         }
 
         public delegate void DlgtCloseForm();

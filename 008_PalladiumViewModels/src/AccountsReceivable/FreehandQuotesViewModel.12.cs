@@ -167,8 +167,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     var formDocSets = new FormDocSets();
                     await formDocSets.LoadData(false, PL_INV_SO_DocType.FreehandQuotes);
-                    reportName = formDocSets[SelectedDocumentForm, PL_INV_SO_DocType.FreehandQuotes].Form;
-                    formPrinter = formDocSets[SelectedDocumentForm, PL_INV_SO_DocType.FreehandQuotes].Printer;
+                    reportName = formDocSets[SelectedDocumentForm, (int)PL_INV_SO_DocType.FreehandQuotes].Form;
+                    formPrinter = formDocSets[SelectedDocumentForm, (int)PL_INV_SO_DocType.FreehandQuotes].Printer;
                 }
 
                 // The report definition is loaded from the form's file path, and its first data
@@ -303,7 +303,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     var formDocSets = new FormDocSets();
                     await formDocSets.LoadData(false, PL_INV_SO_DocType.FreehandQuotes);
-                    reportName = formDocSets[SelectedDocumentForm, PL_INV_SO_DocType.FreehandQuotes].Form;
+                    reportName = formDocSets[SelectedDocumentForm, (int)PL_INV_SO_DocType.FreehandQuotes].Form;
                 }
 
                 GrapeCity.ActiveReports.PageReport rpt = new PageReport(new FileInfo(reportName));
@@ -420,7 +420,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     var formDocSets = new FormDocSets();
                     await formDocSets.LoadData(false, PL_INV_SO_DocType.FreehandQuotes);
-                    reportName = formDocSets[SelectedDocumentForm, PL_INV_SO_DocType.FreehandQuotes].Form;
+                    reportName = formDocSets[SelectedDocumentForm, (int)PL_INV_SO_DocType.FreehandQuotes].Form;
                 }
                 var email = new Email();
                 GrapeCity.ActiveReports.PageReport rpt = new PageReport(new FileInfo(reportName));

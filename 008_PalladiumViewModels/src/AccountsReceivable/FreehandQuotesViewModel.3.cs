@@ -123,7 +123,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public event DlgtOpenInvJournalCodes EventOpenInvJournalCodes;
 
-        public delegate void DlgtHideSalesGridRow(int row);
+        public delegate void DlgtHideSalesGridRow();
         public event DlgtHideSalesGridRow EventHideFreehandGridRow;
 
         public event DlgtGridLastRowFocus EventGridLastrowFocus;

@@ -129,7 +129,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // throws, the form is left unchanged and the "no document" message is shown.
                 docNumber = await _freehandQuotesDB.NavigateDocumentByNumber(DocNumber, isPrevious);
                 // When ClearForm returns false, the current document stays loaded.
-                if (!await ClearForm())
+                if (!await ClearForm(false))
                     return;
 
                 LoadDocument(docNumber);

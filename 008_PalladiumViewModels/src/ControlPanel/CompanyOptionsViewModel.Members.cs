@@ -18,12 +18,15 @@ namespace Palladium.ViewModels.ControlPanel
     /// </summary>
     public partial class CompanyOptionsViewModel
     {
-        /// <summary>tblOptLineFields.intModule of the document line fields (projects are module 3).</summary>
+        /// <summary>
+        /// tblOptLineFields.intModule of the document line fields as this screen files them (projects are
+        /// module 3); WA takes a number neither this screen nor 001's project checklist (module 2) uses.
+        /// </summary>
         public enum ModuleType
         {
             AP = 0,
             AR = 1,
-            WA = 2
+            WA = 4
         }
 
         #region WA document line fields

@@ -14,6 +14,8 @@ namespace Palladium.ViewModels.HelperClasses
         public string ReceivablesEmailSQ { get { Fetch(new[] { "ReceivablesEmailSQ" }); return Form("ReceivablesEmailSQ"); } }
         public string ReceivablesEmailCL { get { Fetch(new[] { "ReceivablesEmailCL" }); return Form("ReceivablesEmailCL"); } }
         public string ReceivablesEmailPL { get { Fetch(new[] { "ReceivablesEmailPL" }); return Form("ReceivablesEmailPL"); } }
+        // free-hand quotes go out with the quotes' e-mail text (tblForms keeps no text of their own)
+        public string ReceivablesEmailFQ { get { return ReceivablesEmailSQ; } }
         public string ReceivablesEmailOverdueInvoices { get { Fetch(new[] { "ReceivablesEmailOverdueInvoices" }); return Form("ReceivablesEmailOverdueInvoices"); } }
 
         // The invoice, sales order and quote forms of the set, else their built-in layouts.
@@ -33,6 +35,8 @@ namespace Palladium.ViewModels.HelperClasses
         public string INDefaultWSWIP { get { return SalesDefaultForm("Ent_WSWIP"); } }
         public string INDefaultWSSI { get { return SalesDefaultForm("Ent_WSServiceableItem"); } }
         public string INDefaultWSPJ { get { return SalesDefaultForm("Ent_WSProcessJob"); } }
+        /// <summary>The free-hand quote's built-in layout.</summary>
+        public string QSDefault { get { return SalesDefaultForm("Ent_FreehandQuote"); } }
 
         /// <summary>
         /// Reads the forms of a workshop document type (key "WSSI", "WSWIP" ...) and the types named

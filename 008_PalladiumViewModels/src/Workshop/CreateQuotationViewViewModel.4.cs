@@ -590,7 +590,7 @@ namespace Palladium.ViewModels.Workshop
             #region commands
             OpenUserFormCommand = new RelayCommand(OpenUserForm);
 
-            OpenServiceableItemPickerCommand = new RelayCommand(OpenServiceableItemPicker);
+            OpenServiceableItemPickerCommand = new RelayCommand(OpenWorkshopPicker);
 
             PickInventoryItemCommand = new RelayCommand(PickInventory);
 

@@ -78,7 +78,7 @@ namespace Palladium.ViewModels.Workshop
         {
             try
             {
-                var inventoryPickerViewModel = new InventoryPickerViewModel(true, false);
+                var inventoryPickerViewModel = new InventoryPickerViewModel(InventoryTypeFind.ALL);
 
                 if (_createQuotationDB == null)
                     _createQuotationDB = new CreateQuotationDB();

@@ -1530,7 +1530,7 @@ namespace Palladium.ViewModels.Workshop
                         {
                             JobTemplateDTEntities.ElementAt(row).Unit = _invList.SellUnit;
                         }
-                        if (_invList.Type != (int)ItemType.StockItem && _invList.Type == (int)ItemType.BuyoutItem)
+                        if (_invList.Type != (int)WSItemType.Inventory && _invList.Type == (int)WSItemType.Buyout)
                         {
                             _isBuyoutItemSelected = true;
                             _buyoutItemSelected++;
@@ -1540,8 +1540,8 @@ namespace Palladium.ViewModels.Workshop
                         JobTemplateDTEntities.ElementAt(row).TypeDesc = CommonFunctions.GetItemTypeDiscription(_invList.Type);
                         // Items that are neither stock nor buy-out always get a quantity of 1,
                         // matching how their totals are priced.
-                        if (JobTemplateDTEntities.ElementAt(row).ItemType != (int)ItemType.StockItem &&
-                            JobTemplateDTEntities.ElementAt(row).ItemType != (int)ItemType.BuyoutItem)
+                        if (JobTemplateDTEntities.ElementAt(row).ItemType != (int)WSItemType.Inventory &&
+                            JobTemplateDTEntities.ElementAt(row).ItemType != (int)WSItemType.Buyout)
                         {
                             _jobTemplateDTEntities.ElementAt(row).Qty = 1;
                         }
@@ -1591,7 +1591,7 @@ namespace Palladium.ViewModels.Workshop
                     // For item types other than stock and buy-out, the line is priced for a
                     // quantity of one, whatever quantity the row holds.
                     var qtyForTotals = 1m;
-                    if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.StockItem || JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.BuyoutItem)
+                    if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Inventory || JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Buyout)
                     {// ITEMJOUR_BUYOUT
                         qtyForTotals = qtyValue;
                     }
@@ -1643,7 +1643,7 @@ namespace Palladium.ViewModels.Workshop
                 {
                     var qtyForTotals = 1m;
 
-                    if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.StockItem || JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.BuyoutItem)
+                    if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Inventory || JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Buyout)
                     {// ITEMJOUR_BUYOUT
                         qtyForTotals = JobTemplateDTEntities.ElementAt(row).Qty;
                     }
@@ -1679,7 +1679,7 @@ namespace Palladium.ViewModels.Workshop
                 {
                     var qtyForTotals = 1m;
 
-                    if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.StockItem || JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.BuyoutItem)
+                    if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Inventory || JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Buyout)
                     {// ITEMJOUR_BUYOUT
                         qtyForTotals = JobTemplateDTEntities.ElementAt(row).Qty;
                     }
@@ -1757,9 +1757,9 @@ namespace Palladium.ViewModels.Workshop
                 {
                     // Lines are grouped by ItemType. Amounts of types other than stock, hour
                     // labour and buy-out are not counted in any total.
-                    _inventoryTotal = JobTemplateDTEntities.Where(x => x.ItemType == (int)ItemType.StockItem).Sum(x => x.Amount);
-                    _labourTotal = JobTemplateDTEntities.Where(x => x.ItemType == (int)ItemType.Labour).Sum(x => x.Amount);
-                    _buyoutTotal = JobTemplateDTEntities.Where(x => x.ItemType == (int)ItemType.BuyoutItem).Sum(x => x.Amount);
+                    _inventoryTotal = JobTemplateDTEntities.Where(x => x.ItemType == (int)WSItemType.Inventory).Sum(x => x.Amount);
+                    _labourTotal = JobTemplateDTEntities.Where(x => x.ItemType == (int)WSItemType.Labour).Sum(x => x.Amount);
+                    _buyoutTotal = JobTemplateDTEntities.Where(x => x.ItemType == (int)WSItemType.Buyout).Sum(x => x.Amount);
                     InventoryTypeTotal = "R " + _inventoryTotal.ToString("#,##0.00");
                     LabourTypeTotal = "R " + _labourTotal.ToString("#,##0.00");
                     BuyoutTypeTotal = "R " + _buyoutTotal.ToString("#,##0.00");
@@ -1790,11 +1790,11 @@ namespace Palladium.ViewModels.Workshop
             _imageCount = await _salesDB.GetImageCount(part);
             JobTemplateDTEntities.ElementAt(row).ImageCount = _imageCount;
             IsViewImagesEnabled = _imageCount > 0 ? true : false;
-            if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.StockItem)
+            if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Inventory)
             {
                 qtyForTotals = JobTemplateDTEntities.ElementAt(row).Qty;
             }
-            else if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)ItemType.BuyoutItem)
+            else if (JobTemplateDTEntities.ElementAt(row).ItemType == (int)WSItemType.Buyout)
             {
                 qtyForTotals = JobTemplateDTEntities.ElementAt(row).Qty;
             }

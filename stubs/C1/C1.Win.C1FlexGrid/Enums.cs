@@ -35,5 +35,5 @@ namespace C1.Win.C1FlexGrid
 
 namespace C1.Win.C1FlexGrid.Util.BaseControls
 {
-    public enum BorderStyleEnum { None, FixedSingle, Fixed3D, Light3D, XpThemes, Flat }
+    public enum BorderStyleEnum { None, FixedSingle, Fixed3D, Light3D, XpThemes, Flat, Single, Class, Static }
 }

@@ -388,7 +388,7 @@ namespace Palladium.Views.AccountsReceivable
                                 // CR, SO and LB documents are loaded with LoadDocument, while IN
                                 // and CN use LoadInv. A reference with any other prefix opens
                                 // nothing.
-                                SalesViewModel salesViewModel = new SalesViewModel(ARSalesType.CreditRequest, false, Authorized: false, IsSalesTrans: false, LoadSOID: "");
+                                SalesViewModel salesViewModel = new SalesViewModel(ARSalesType.CreditRequest, false);
                                 salesViewModel.Load();
                                 salesViewModel.LoadDocument(strCurrentCellValue);
                                 Sales transactionInvoice = new Sales(salesViewModel);

@@ -45,7 +45,7 @@ namespace Palladium.Views.CRM
                 if (CRMscheduler.SelectedAppointments != null && CRMscheduler.SelectedAppointments.Count() > 0 && CRMscheduler.SelectedAppointments[0].Id != null)
                 {
                     var actionEntity = await _cRMCalendarViewModel.GetActivityActionsByID(Convert.ToInt64(CRMscheduler.SelectedAppointments[0].Id));
-                    CRMActionViewModel actionViewModel = new CRMActionViewModel(actionEntity, true);
+                    CRMActionViewModel actionViewModel = new CRMActionViewModel(actionEntity, true, Common.Enums.ActionUpdateMode.CalendarAction);
                     // The action dialog writes changes straight to the database instead of into a
                     // parent collection.
                     actionViewModel.IsUpdateDbMode = true;

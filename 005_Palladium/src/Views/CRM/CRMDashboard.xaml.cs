@@ -113,7 +113,7 @@ namespace Palladium.Views.CRM
         {
             try
             {
-                CRMActionViewModel actionViewModel = new CRMActionViewModel(_cRMActivityViewModel.SelectedCRMActivityActionEntityDashboard, isEdit);
+                CRMActionViewModel actionViewModel = new CRMActionViewModel(_cRMActivityViewModel.SelectedCRMActivityActionEntityDashboard, isEdit, Common.Enums.ActionUpdateMode.Edit);
                 actionViewModel.IsUpdateDbMode = true;
                 // Max on an empty sequence throws, so the highest existing ActivityActionID is
                 // passed only when there are rows.

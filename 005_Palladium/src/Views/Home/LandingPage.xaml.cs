@@ -542,7 +542,7 @@ namespace Palladium.Views.Home
         private async void _landingPageViewModel_EventOpenSalesInvoiceForm()
         {
             // The view model is loaded before the Sales window is created and shown.
-            SalesViewModel salesViewModel = new SalesViewModel(arSalesType: ARSalesType.SalesInvoice);
+            SalesViewModel salesViewModel = new SalesViewModel(salesType: ARSalesType.SalesInvoice);
             await salesViewModel.Load();
             Sales salesView = new Sales(salesViewModel);
             salesView.Show();

@@ -1130,12 +1130,12 @@ namespace Palladium.Views.PointOfSale
             if (e.OriginalSource.GetType() == typeof(Border))
             {
                 FrameworkElement child = (FrameworkElement)((Decorator)e.OriginalSource).Child;
-                _posDashboardViewModel.SelectMenuItem(child.Tag, isShortcutButton: true);
+                _posDashboardViewModel.SelectMenuItem(child.Tag, isShortcutbar: true);
             }
             else
             {
                 Grid grid = (e.OriginalSource as FrameworkElement).Parent as Grid;
-                _posDashboardViewModel.SelectMenuItem(grid.Tag, isShortcutButton: true);
+                _posDashboardViewModel.SelectMenuItem(grid.Tag, isShortcutbar: true);
             }
             if (_posDashboardViewModel.OpenNewScreenList.Count > 0)
             {

@@ -1,5 +1,6 @@
 // The customers screen without its window: a new customer filled in on the add form and saved with
-// the screen's save command reaches tblCustomers, and the add/edit form is closed.
+// the screen's save command reaches tblCustomers, and the add/edit form is closed; the custom fields
+// are captioned and required as the company options set them for customers.
 using System;
 using System.Data.SqlClient;
 using System.Threading.Tasks;
@@ -66,6 +67,26 @@ namespace Palladium.Tests.ViewModels.H18Customers
                     Assert.Equal("30 Days", reader.GetString(2));
                 }
             }
+        }
+
+        [Fact]
+        public async Task CustomFieldsTakeTheirCaptionsAndRequiredFlagsFromTheCompanyOptions()
+        {
+            using (var cn = new SqlConnection(_cnnString))
+            using (var cmd = new SqlCommand("INSERT INTO tblOptFields (strRec1, bitRec1, strRec2, bitRec2, strRecDoc1, strPayDoc1) VALUES ('Region', 1, 'Branch', 0, 'Job No', 'PO Ref')", cn))
+            {
+                cn.Open();
+                cmd.ExecuteNonQuery();
+            }
+            var vm = new CustomersViewModel(false, true);
+
+            vm.CustomerLoadProcess();
+            await Until(() => vm.OptionFields != null);
+
+            Assert.Equal("Region:", vm.FieldOneHeader);
+            Assert.Equal("Branch:", vm.FieldTwoHeader);
+            Assert.Equal("This is mandatory field.", vm["Field1"]);
+            Assert.Equal(string.Empty, vm["Field2"]);
         }
     }
 }
