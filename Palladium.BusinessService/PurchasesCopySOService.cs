@@ -24,7 +24,7 @@ namespace Palladium.BusinessService
             var parts = new List<string>();
             string Lines(string lines, string header, string key, string name, string where, bool bookmark) =>
                 "SELECT L.strPartNumber AS PartNumber, L.strPartDesc AS PartDesc, ISNULL(L.decQty, 0) AS Qty, ISNULL(L.decPriceEaExc, 0) AS PriceEaExc, ISNULL(L.decLineTotInc, 0) AS LineTotInc, ISNULL(L.decLineTaxAmt, 0) AS LineTaxAmt, " +
-                "L.strTaxCode AS TaxCode, L.intLineNo AS InvOrdDocID, " + (lines == "tblOrderDocQDT" ? "NULL" : "L.strLocation") + " AS Location, H." + key + " AS DocID, H.dteJournalDate AS DocDate " +
+                "L.strTaxCode AS TaxCode, " + (lines == "tblOrderDocQDT" ? "NULL" : "L.strLocation") + " AS Location, H." + key + " AS InvOrdDocID, H.dteJournalDate AS DocDate " +
                 "FROM " + lines + " L INNER JOIN " + header + " H ON H." + key + " = L." + key + " WHERE " + where + " AND H.dteJournalDate BETWEEN @SQStart AND @SQEnd" +
                 (string.IsNullOrEmpty(set.Name) ? "" : " AND H." + name + " = @SQName") + (string.IsNullOrEmpty(set.InvDocID) ? "" : " AND H." + key + " = @SQDoc") + (set.IsBookmark && bookmark ? " AND H.bitBookmark = 1" : "") +
                 (string.IsNullOrEmpty(set.Search) ? "" : " AND (H." + key + " LIKE @SQSearch OR L.strPartNumber LIKE @SQSearch OR L.strPartDesc LIKE @SQSearch)");

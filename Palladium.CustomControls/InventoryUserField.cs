@@ -35,7 +35,7 @@ namespace Palladium.CustomControls
         }
 
         public string Description { get; set; }
-        public string DescriptionOrder { get; set; }
+        public int DescriptionOrder { get; set; }
         public bool IsNew { get; set; }
         public bool IsInSearch { get; set; }
 

@@ -782,8 +782,8 @@ namespace Palladium.Entities
         public string LabelValue { get => _labelValue; set => Set(ref _labelValue, value); }
         private string _descriptionOLD;
         public string DescriptionOLD { get => _descriptionOLD; set => Set(ref _descriptionOLD, value); }
-        private string _descriptionOrder;
-        public string DescriptionOrder { get => _descriptionOrder; set => Set(ref _descriptionOrder, value); }
+        private int _descriptionOrder;
+        public int DescriptionOrder { get => _descriptionOrder; set => Set(ref _descriptionOrder, value); }
         private ObservableCollection<InvItemDescriptionEntity> _itemDescriptionDropdownEntities;
         public ObservableCollection<InvItemDescriptionEntity> ItemDescriptionDropdownEntities { get => _itemDescriptionDropdownEntities; set => Set(ref _itemDescriptionDropdownEntities, value); }
         private bool _isNew;

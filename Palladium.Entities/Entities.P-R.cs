@@ -910,8 +910,8 @@ namespace Palladium.Entities
         public decimal LineDiscPerc { get => _lineDiscPerc; set => Set(ref _lineDiscPerc, value); }
         private List<SerialNumberEntity> _userData;
         public List<SerialNumberEntity> UserData { get => _userData; set => Set(ref _userData, value); }
-        private int _invOrdDocID;
-        public int InvOrdDocID { get => _invOrdDocID; set => Set(ref _invOrdDocID, value); }
+        private string _invOrdDocID;
+        public string InvOrdDocID { get => _invOrdDocID; set => Set(ref _invOrdDocID, value); }
         private decimal _priceEaExc;
         public decimal PriceEaExc { get => _priceEaExc; set => Set(ref _priceEaExc, value); }
         private string _taxCode;

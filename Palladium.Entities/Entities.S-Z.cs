@@ -539,8 +539,8 @@ namespace Palladium.Entities
         public int LocID { get => _locID; set => Set(ref _locID, value); }
         private string _taxObjectByte;
         public string TaxObjectByte { get => _taxObjectByte; set => Set(ref _taxObjectByte, value); }
-        private Guid _inventoryGUID;
-        public Guid InventoryGUID { get => _inventoryGUID; set => Set(ref _inventoryGUID, value); }
+        private string _inventoryGUID;
+        public string InventoryGUID { get => _inventoryGUID; set => Set(ref _inventoryGUID, value); }
         private bool _isDimensionsRequired;
         public bool IsDimensionsRequired { get => _isDimensionsRequired; set => Set(ref _isDimensionsRequired, value); }
         private string _locationName;

@@ -179,7 +179,7 @@ namespace Palladium.BusinessService.ControlPanel
         /// <summary>Adds a description field, or renames it (DescriptionOLD) with the items' values under it.</summary>
         public string AddItemDescription(InvItemDescriptionEntity invItemDescriptionEntity)
         {
-            var field = new { SQDescription = invItemDescriptionEntity.Description, SQOld = invItemDescriptionEntity.DescriptionOLD, SQOrder = int.TryParse(invItemDescriptionEntity.DescriptionOrder, out int order) ? order : 0 };
+            var field = new { SQDescription = invItemDescriptionEntity.Description, SQOld = invItemDescriptionEntity.DescriptionOLD, SQOrder = invItemDescriptionEntity.DescriptionOrder };
             using (var db = Open(true))
             {
                 if (!string.IsNullOrEmpty(field.SQOld) && db.Scalar<int>("Select Count(strDescription) AS Count from tblInvDescription where strDescription=@SQOld", field) > 0)

@@ -2076,12 +2076,17 @@ namespace Palladium.Common.Enums
         Complete = 4,
     }
 
+    /// <summary>
+    /// Workshop document kinds. The screens name one document under several names (the invoice job as
+    /// Invoice/InvoiceJob/IJB/PL_IJB, the process job as Process/ProcessJob/PJB, the quote as
+    /// Quote/Quotation/WSQ/QuotationJob): those names share one value.
+    /// </summary>
     public enum WSTransactionType
     {
-        Invoice = 0,
+        Invoice = InvoiceJob,
         Quote = 1,
         ProcessJob = 2,
-        Quotation = 3,
+        Quotation = Quote,
         InvoiceJob = 4,
         SalesInvoice = 5,
         SalesOrder = 6,
@@ -2093,8 +2098,8 @@ namespace Palladium.Common.Enums
         InvoiceRegular = 12,
         Sales = 13,
         JobOrder = 14,
-        PJB = 15,
-        Process = 16,
+        PJB = ProcessJob,
+        Process = ProcessJob,
         Estimate = 17,
         Workshop = 18,
         JobTemplate = 19,
@@ -2106,12 +2111,12 @@ namespace Palladium.Common.Enums
         ProcessRequest = 25,
         ProcessingJob = 26,
         JobCard = 27,
-        PL_IJB = 28,
+        PL_IJB = InvoiceJob,
         Jobs = 29,
         TakeJobs = 30,
         ActualFixedQtyBill = 31,
-        IJB = 32,
-        WSQ = 33,
+        IJB = InvoiceJob,
+        WSQ = Quote,
         Quotations = 34,
         Invo = 35,
         OpenProcessingJobOnInvoice = 36,
@@ -2157,7 +2162,7 @@ namespace Palladium.Common.Enums
         ServicableItemSearch = 76,
         Forward = 77,
         None = 78,
-        QuotationJob = 79,
+        QuotationJob = Quote,
         QuotationProcess = 80,
         SalesOrderProcess = 81,
         InvoiceProcess = 82,

@@ -242,7 +242,6 @@ namespace Palladium.Common.Helpers
             {
                 case WSTransactionType.Quote:
                     prefix = sales.WQNumber; next = sales.NextWQuoteNumber; break;
-                case WSTransactionType.Process:
                 case WSTransactionType.ProcessJob:
                     prefix = sales.PJBNumber; next = sales.NextProcessJobNumber; break;
                 case WSTransactionType.TRAN_TYPE_IR:

@@ -31,8 +31,19 @@ Public Class frmAccountPicker
         LandedCost
     End Enum
 
-    Friend strPickedAcctDeptString As String = ""
-    Friend strPickedAccountDesc As String = ""
+    Private m_PickedAcctDeptString As String = ""
+    Private m_PickedAccountDesc As String = ""
+    ' Read-only properties: callers read them with and without parentheses.
+    Friend ReadOnly Property strPickedAcctDeptString As String
+        Get
+            Return m_PickedAcctDeptString
+        End Get
+    End Property
+    Friend ReadOnly Property strPickedAccountDesc As String
+        Get
+            Return m_PickedAccountDesc
+        End Get
+    End Property
     Friend blnCheckBoxSelect As Boolean
 
     Private ReadOnly atfToFind As AcctToFind
@@ -170,8 +181,8 @@ Public Class frmAccountPicker
                 If MsgBox("No department is selected for this account. Continue?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Application.ProductName) <> MsgBoxResult.Yes Then Exit Sub
             End If
         End If
-        strPickedAcctDeptString = GetAccountNumberForDisplay(strAccount, intDept)
-        strPickedAccountDesc = lvwAccounts.SelectedItems(0).SubItems(1).Text
+        m_PickedAcctDeptString = GetAccountNumberForDisplay(strAccount, intDept)
+        m_PickedAccountDesc = lvwAccounts.SelectedItems(0).SubItems(1).Text
         ' Shown modally, the dialog closes on its result.
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub

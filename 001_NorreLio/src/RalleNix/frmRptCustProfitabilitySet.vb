@@ -30,9 +30,7 @@ Public Class frmRptCustProfitabilitySet
     Private Sub RefreshForm()
         Dim cmd As SqlClient.SqlCommand
         Try
-            With mSystemVariables
-                If .cn.State <> ConnectionState.Open Then .cn.Open()
-            End With
+            If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
             cmd = New SqlClient.SqlCommand
             cmd.Connection = mSystemVariables.cn
 

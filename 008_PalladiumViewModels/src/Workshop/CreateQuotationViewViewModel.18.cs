@@ -625,11 +625,28 @@ namespace Palladium.ViewModels.Workshop
         }
 
         /// <summary>
-        /// Not awaited by the caller, so the layout settings may apply after the load returns.
+        /// Not awaited by the caller, so the settings may apply after the load returns: each loaded
+        /// line takes its item's type, price-change and sell-from-stock flags.
         /// </summary>
         private async void LoadHiddenColumns()
         {
-            await _salesDB.GetJobCardLayoutSettings(this);
+            try
+            {
+                foreach (SalesEntity line in ProcessDocDTEntities.Where(s => !string.IsNullOrEmpty(s.Number)).ToList())
+                {
+                    InvEntity invEntity = await _commonAccessDB.GetHiddenColumns(line.Number);
+                    if (invEntity == null)
+                        throw new InventoryNotFoundException(string.Format(SystemVariables.ItemNotFound, line.Number));
+
+                    line.Type = invEntity.Type;
+                    line.IsAllowChngPrice = invEntity.AllowPriceChg;
+                    line.SellFromStock = invEntity.SellFromStock;
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
 

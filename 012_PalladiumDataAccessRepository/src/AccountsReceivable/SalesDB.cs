@@ -20,7 +20,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
 	/// <summary>
 	/// Represents an account sales database object.
 	/// </summary>
-	public class SalesDB
+	public partial class SalesDB
 	{
 		#region FieldsOrConstants
 		/// <summary>

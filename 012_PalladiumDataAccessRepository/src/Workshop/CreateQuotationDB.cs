@@ -27,6 +27,9 @@ namespace Palladium.DataAccess.Repository.Workshop
         private readonly CommonWorkshopService _commonWorkshopService;
         private readonly SalesService _salesService;
 
+        /// <summary>Cleared by the job screen when an edit of the lines did not come from the quote itself.</summary>
+        public bool _isCreateQuoteEvent;
+
         /// <summary>
         /// Each instance builds its own set of business services. They are used only on the local
         /// path, when the API flag is off.

@@ -26,7 +26,7 @@ namespace C1.Win.C1Chart
 
         public C1Chart()
         {
-            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.UserPaint, true);
+            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.UserPaint | ControlStyles.SupportsTransparentBackColor, true);
             ChartArea = new Area(this);
             ChartGroups = new ChartGroupsCollection(this);
             Header = new Title(this);

@@ -26,11 +26,11 @@ Namespace Forms
             mSystemVariables.PL_HomeCurrencyCode = "USD"
 
             Using frm As New frmAccountPicker(frmAccountPicker.AcctToFind.Bank, False, False, "", "", mEnums.PL_DepartmentReq.No, Nothing, False, "", Nothing, False)
-                frm.RefreshForm()
+                frm.Show() ' its Load reads the accounts
                 Assert.Equal({"1000"}, frm.lvwAccounts.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
 
                 frm.lvwAccounts.Items(0).Selected = True
-                ' OK on a picker that is not on screen: its click handler, as the button runs it.
+                ' OK: its click handler, as the button runs it.
                 frm.GetType().GetMethod("OK_Button_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.OK_Button, EventArgs.Empty})
                 Assert.Equal(DialogResult.OK, frm.DialogResult)
                 Assert.Equal("1000", frm.strPickedAcctDeptString)

@@ -23426,3 +23426,86 @@ GO
 -- The drawer's petty cash account (frmPOSDrawer "Petty Cash Account", arListPOSDrawers PettyCashAcct), an account string like intOverShortAcct
 ALTER TABLE [dbo].[tblPOSDr] ADD [intPettyCashAcct] nvarchar(50) NULL
 GO
+
+-- tblInv.bitRequireApproval: the item may only go on a workshop job once approved (SalesService.GetApprovalForInventory)
+ALTER TABLE [dbo].[tblInv] ADD [bitRequireApproval] bit NULL DEFAULT 0
+GO
+
+-- tblTaxCodes / tblTaxCodeExt in the column order 001 reads and writes them by position
+-- (frmTaxes: SELECT * FROM tblTaxCodes reads 2 = intAllowedJournals, 3-6 = vendor/customer/payment/
+-- receipt defaults; INSERT INTO tblTaxCodeExt VALUES (code, tax name, status, rate, included,
+-- refundable, updated); winContractBillingInvoices reads tblTaxCodeExt column 3 as the rate).
+CREATE TABLE [dbo].[tblTaxCodes_Order] (
+    [strTaxCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [intAllowedJournals] int NULL,
+    [bitDefVendors] bit NULL DEFAULT 0,
+    [bitDefCustomers] bit NULL DEFAULT 0,
+    [bitDefCBPayments] bit NULL DEFAULT 0,
+    [bitDefCBReceipts] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL,
+    [bitRequiresOrderNumber] bit NULL DEFAULT 0,
+    [strReferenceLabel] nvarchar(100) NULL,
+    [bitSetLength] bit NULL DEFAULT 0,
+    [intMinLength] int NULL,
+    [intMaxLength] int NULL,
+    [bitValidateCharacters] bit NULL DEFAULT 0,
+    [intValidationCharacterType] int NULL
+)
+GO
+INSERT INTO [dbo].[tblTaxCodes_Order] ([strTaxCode], [strDescription], [intAllowedJournals], [bitDefVendors], [bitDefCustomers], [bitDefCBPayments], [bitDefCBReceipts], [dteRowUpdated], [bitRequiresOrderNumber], [strReferenceLabel], [bitSetLength], [intMinLength], [intMaxLength], [bitValidateCharacters], [intValidationCharacterType])
+SELECT [strTaxCode], [strDescription], [intAllowedJournals], [bitDefVendors], [bitDefCustomers], [bitDefCBPayments], [bitDefCBReceipts], [dteRowUpdated], [bitRequiresOrderNumber], [strReferenceLabel], [bitSetLength], [intMinLength], [intMaxLength], [bitValidateCharacters], [intValidationCharacterType] FROM [dbo].[tblTaxCodes]
+GO
+DROP TABLE [dbo].[tblTaxCodes]
+GO
+CREATE TABLE [dbo].[tblTaxCodes] (
+    [strTaxCode] nvarchar(100) NULL,
+    [strDescription] nvarchar(255) NULL,
+    [intAllowedJournals] int NULL,
+    [bitDefVendors] bit NULL DEFAULT 0,
+    [bitDefCustomers] bit NULL DEFAULT 0,
+    [bitDefCBPayments] bit NULL DEFAULT 0,
+    [bitDefCBReceipts] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL,
+    [bitRequiresOrderNumber] bit NULL DEFAULT 0,
+    [strReferenceLabel] nvarchar(100) NULL,
+    [bitSetLength] bit NULL DEFAULT 0,
+    [intMinLength] int NULL,
+    [intMaxLength] int NULL,
+    [bitValidateCharacters] bit NULL DEFAULT 0,
+    [intValidationCharacterType] int NULL
+)
+GO
+INSERT INTO [dbo].[tblTaxCodes] SELECT * FROM [dbo].[tblTaxCodes_Order]
+GO
+DROP TABLE [dbo].[tblTaxCodes_Order]
+GO
+CREATE TABLE [dbo].[tblTaxCodeExt_Order] (
+    [strTaxCode] nvarchar(100) NULL,
+    [strTaxName] nvarchar(255) NULL,
+    [intStatus] int NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [bitIncluded] bit NULL DEFAULT 0,
+    [bitRefundable] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
+)
+GO
+INSERT INTO [dbo].[tblTaxCodeExt_Order] ([strTaxCode], [strTaxName], [intStatus], [decRate], [bitIncluded], [bitRefundable], [dteRowUpdated])
+SELECT [strTaxCode], [strTaxName], [intStatus], [decRate], [bitIncluded], [bitRefundable], [dteRowUpdated] FROM [dbo].[tblTaxCodeExt]
+GO
+DROP TABLE [dbo].[tblTaxCodeExt]
+GO
+CREATE TABLE [dbo].[tblTaxCodeExt] (
+    [strTaxCode] nvarchar(100) NULL,
+    [strTaxName] nvarchar(255) NULL,
+    [intStatus] int NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [bitIncluded] bit NULL DEFAULT 0,
+    [bitRefundable] bit NULL DEFAULT 0,
+    [dteRowUpdated] datetime NULL
+)
+GO
+INSERT INTO [dbo].[tblTaxCodeExt] SELECT * FROM [dbo].[tblTaxCodeExt_Order]
+GO
+DROP TABLE [dbo].[tblTaxCodeExt_Order]
+GO

@@ -49,7 +49,7 @@ namespace Palladium.Tests.Repository.Pickers
             Assert.Equal(new[] { "IS2", "IS1" }, (await issues.GetInvDocPickerData(Day.AddDays(-5), Day, (int)DocTypeToFind.Issue, "Date", false, true)).Select(d => d.DocumentNumber));
 
             var copy = await new PurchasesCopySODB().GetPurchasesCopySOSearch(new PurchasesCopySOSearchSetEntity { ViewType = (int)TranType.SB, BookmarkType1 = 1, BookmarkType2 = 2, BookmarkType3 = 3, Name = "C1", StartDate = Day, EndDate = Day });
-            Assert.Equal(new[] { ("KETTLE", 2m, 1), ("KETTLE", 2m, 1), ("FUSE", 3m, 1) }, copy.Select(l => (l.PartNumber, l.Qty, l.InvOrdDocID)));
+            Assert.Equal(new[] { ("KETTLE", 2m, "INV1"), ("KETTLE", 2m, "SO1"), ("FUSE", 3m, "QU1") }, copy.Select(l => (l.PartNumber, l.Qty, l.InvOrdDocID)));
 
             Assert.Equal(new[] { ("FUSE", "Fuse", 2m), ("PLUG", "Plug", 1m) }, (await new InvUpsellItemsDB().GetInventoryUpsellData("KETTLE")).Select(u => (u.PartItemNumber, u.Description, u.QtyToUse)));
         }
