@@ -3532,6 +3532,10 @@ namespace Palladium.Entities
 
     public partial class UtilityVendorEntity : BaseEntity
     {
+        private string _vendName;
+        public string VendName { get => _vendName; set => Set(ref _vendName, value); }
+        private string _vendDesc;
+        public string VendDesc { get => _vendDesc; set => Set(ref _vendDesc, value); }
         private string _taxCode;
         public string TaxCode { get => _taxCode; set => Set(ref _taxCode, value); }
         private string _currency;

@@ -17,9 +17,6 @@ namespace Palladium.BusinessService.ControlPanel
         /// <summary>Said by the members that read the extractor's copies of the old package's data.</summary>
         private const string Extractor = "The layout of the conversion extractor's copies of the old package's data (the tblUtilityPerv* tables and its own connection) is not in the code, so this step cannot run here.";
 
-        /// <summary>Said by the conversion steps whose rules are not worked out in this service yet.</summary>
-        private const string NotWritten = "This conversion step is not written in the in-process service yet.";
-
         public IEnumerable<PastelConvDataImportEntity> GetDataTransfersData(string custName)
         {
             throw new NotSupportedException(Extractor);
@@ -267,7 +264,7 @@ namespace Palladium.BusinessService.ControlPanel
 
         public IEnumerable<UtilityVendorEntity> GetUtilityVendorsList()
         {
-            throw new NotSupportedException(NotWritten);
+            return Query<UtilityVendorEntity>("SELECT strVendName FROM tblUtilityVendors ORDER BY strVendName");
         }
 
         public int GetVendorsCount()
@@ -282,7 +279,7 @@ namespace Palladium.BusinessService.ControlPanel
 
         public IEnumerable<UtilityVendorEntity> GetVendorsList()
         {
-            return Query<UtilityVendorEntity>("SELECT strTaxCode, strCurrency, strTerm, strVendCategory, strCellPhone, dteSince, dteLastUpdated AS Updated, strTenderType FROM tblVendors ORDER BY strVendName");
+            return Query<UtilityVendorEntity>("SELECT strVendName, strVendDesc, strTaxCode, strCurrency, strTerm, strVendCategory, strCellPhone, dteSince, dteLastUpdated AS Updated, strTenderType FROM tblVendors ORDER BY strVendName");
         }
 
         public IEnumerable<UtilityVendorCatEntity> GetPastelVendorsCatList()
@@ -405,7 +402,13 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string ImportInventoryPastel(string partNumber, string desc, int type, string expAcct, int tradeType)
         {
-            throw new NotSupportedException(NotWritten);
+            using (var db = Open(true))
+            {
+                db.Execute("IF NOT EXISTS (SELECT 1 FROM tblInv WHERE strPartNumber = @partNumber) INSERT INTO tblInv (strPartNumber, strDesc, intType, intExpAcct, decBuyToStock, bitInactive, dteLastUpdated) VALUES (@partNumber, @desc, @type, @expAcct, 1, 0, GETDATE())", new { partNumber, desc, type, expAcct });
+                AddToTradeDiscMatrices(db, partNumber, tradeType);
+                db.Commit();
+            }
+            return Success;
         }
 
         public string ImportSalesPersons(string salesName, bool inactive)
@@ -466,7 +469,10 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string ImportVendors(UtilityVendorEntity vendEntity)
         {
-            throw new NotSupportedException(NotWritten);
+            Execute("IF NOT EXISTS (SELECT 1 FROM tblVendors WHERE strVendName = @VendName) INSERT INTO tblVendors (strVendName, strVendDesc, strTaxCode, strCurrency, strTerm, strVendCategory, dteSince, dteLastUpdated, strTenderType, strCellPhone, bitInactive, uID) " +
+                "VALUES (@VendName, @VendDesc, @TaxCode, @Currency, @Term, @VendCategory, @Since, @Updated, @TenderType, @CellPhone, 0, NEWID())",
+                new { vendEntity.VendName, vendEntity.VendDesc, vendEntity.TaxCode, vendEntity.Currency, vendEntity.Term, vendEntity.VendCategory, vendEntity.Since, vendEntity.Updated, vendEntity.TenderType, vendEntity.CellPhone });
+            return Success;
         }
 
         public string ImportAccountSets(UtilityAccountSetEntity acctSetEntity)
@@ -524,7 +530,17 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string ImportTradeDiscMatrix(string partnumber, int type)
         {
-            throw new NotSupportedException(NotWritten);
+            using (var db = Open())
+                AddToTradeDiscMatrices(db, partnumber, type);
+            return Success;
+        }
+
+        /// <summary>Adds the item as a line of the given type (tblTradeDiscMatrixTypesDT.intType) to every matrix period that has no line for it yet.</summary>
+        private static void AddToTradeDiscMatrices(Db db, string partNumber, int type)
+        {
+            db.Execute("INSERT INTO tblTradeDiscMatrixTypesDT (uidMatrixID, intType, intLineNo, decValueFROM, decValueTo, decDiscPerc, strPartNumber, dteLastUpdated) " +
+                "SELECT T.uidMatrixID, @type, ISNULL((SELECT MAX(D.intLineNo) FROM tblTradeDiscMatrixTypesDT D WHERE D.uidMatrixID = T.uidMatrixID), 0) + 1, 0, 0, 0, @partNumber, GETDATE() FROM tblTradeDiscMatrixTypes T " +
+                "WHERE NOT EXISTS (SELECT 1 FROM tblTradeDiscMatrixTypesDT D WHERE D.uidMatrixID = T.uidMatrixID AND D.strPartNumber = @partNumber)", new { partNumber, type });
         }
 
         public IEnumerable<UtilityPervLedgerParameterEntity> GetUtilityPervLedgerParameterList()
@@ -551,7 +567,10 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string UpdateTenderTypesPastel()
         {
-            throw new NotSupportedException(NotWritten);
+            // The tender types that post to a bank (not On Account, not Split Payment) go to the
+            // default bank among the converted linked accounts, as frmMain sets them up.
+            Execute("UPDATE tblTenderTypes SET intGLNumber = (SELECT TOP 1 intGLNumber FROM tblAccounts WHERE bitIsLinkedAccount = 1 AND bitDefBank = 1) WHERE ISNULL(bitAccount, 0) = 0 AND intGLNumber IS NOT NULL", null);
+            return Success;
         }
 
         public int GetLinkedAccountsLYCount()
@@ -571,7 +590,8 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string UpdateCompanyTable(DateTime? startDate)
         {
-            throw new NotSupportedException(NotWritten);
+            Execute("UPDATE tblCompany SET dteEarliestTran = @startDate WHERE dteEarliestTran IS NULL OR dteEarliestTran > @startDate", new { startDate });
+            return Success;
         }
 
         public IEnumerable<UtilityPervLedgerTransactionsEntity> GetTransactionIDList(DateTime? startDate, DateTime? endDate)
@@ -581,7 +601,7 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string ImportJournalCYHist(DateTime? startDate, DateTime? endDate, int transactionID, string username, DateTime dDate, int glType, int countForLoop)
         {
-            throw new NotSupportedException(NotWritten);
+            throw new NotSupportedException(Extractor);
         }
 
         public IEnumerable<UtilityPervHistoryHeaderEntity> GetUtilityPervHistoryHeaderList()
@@ -647,17 +667,55 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string ImportInvoiceDocDT(InvoiceDocDTEntity invDocDTEntity, string costCode, int module)
         {
-            throw new NotSupportedException(NotWritten);
+            using (var db = Open(true))
+            {
+                db.Insert("tblInvoiceDocDT", invDocDTEntity);
+                AllocateToProject(db, module, invDocDTEntity.InvDocID, invDocDTEntity.LineNo, invDocDTEntity.PartNumber, costCode);
+                db.Commit();
+            }
+            return Success;
+        }
+
+        /// <summary>Allocates a converted line to the project its old cost code became (the projects step converts cost codes to tblProjects).</summary>
+        private static void AllocateToProject(Db db, int docType, string docNumber, int lineNo, string partNumber, string costCode)
+        {
+            if (string.IsNullOrWhiteSpace(costCode)) return;
+            db.Execute("INSERT INTO tblProjectAllocations (intDocType, strDocNumber, intLineNo, strProjNumber, strPartNumber) SELECT @docType, @docNumber, @lineNo, strProjNumber, @partNumber FROM tblProjects WHERE strProjNumber = @costCode",
+                new { docType, docNumber, lineNo, partNumber, costCode = costCode.Trim() });
         }
 
         public string InsertInvoiceREVAndREVDTForOpenItems(string docNumber)
         {
-            throw new NotSupportedException(NotWritten);
+            // The order's first revision copy, header and lines, as 001 keeps one for a sales order
+            // it imports (module 2, sales; each line's intStatus 1).
+            using (var db = Open(true))
+            {
+                var values = new
+                {
+                    docNumber,
+                    entID = db.Scalar<long>("SELECT ISNULL(MAX(lngEntID), 0) + 1 FROM tblInvoiceDocREV"),
+                    revision = db.Scalar<int>("SELECT ISNULL(MAX(intRevisionNumber), 0) + 1 FROM tblInvoiceDocREV WHERE strInvDocID = @docNumber", new { docNumber }),
+                    module = 2,
+                    status = 1
+                };
+                db.Execute("INSERT INTO tblInvoiceDocREV (lngEntID,strInvDocID,lngInvTrackID,lngJourID,dteSystemDate,dteJournalDate,dteRequired,strUserName,strCustName,strSoldTo,strShipTo,strReference,decSubTotal,decVAT,decTotal,bitFromSO,strOrdDocID,bitHistoryTrans,strNotes,bitPrinted,bitEmailed,intPaidBy,intAccount,strSalesName,strAddInfo,bitReserved,strCurrency,bitIsForeign,decSubTotalF,decVATF,decTotalF,decExchange,strTerm,intDept,strField1,strField2,strField3,strField4,strField5,strField6,strField7,strField8,strField9,strField10,strField11,strField12,strSubFormated,strVATFormatted,strTotFormatted,dteField13,dteField14,decDiscPerc,decDiscAmt,decDiscAmtF,strDiscFormatted,strOrdFQDocID,strStatusTypeCode,strCNReasonCode,bitBookmark,dteSystemDateTime,strPaidBy,intSentDoc,strVAT,strDelMethodCode,decTotalWeight,decTotalVolWeight,decDeliveryCost,decDeliveryCostF,strDeliveryCostFormatted,intRevisionNumber,dteRevisionDate,strUserCreated,bitIsRepair,strVendName,strBoughtFrom,bitFQConvert,bitSOCopy,bitSOCopyMulti,strVendInvNo,bitFromPO,decNetItemWeight,decNetVolumetricWeight,strSourceMOP,bitCleared,strOrdRFQDocID,bitRFQConvert,strOrdPDocID,intModule,strSOReasonCode,strDelNoteNo,strContractTo,strContBillType,blnAllowAnnualIncrease,intContractPriceIncrease,dtpIncreaseStartDate,bitInactive,strStoreNumber,strEDI) " +
+                    "SELECT @entID,strOrdDocID,NULL,NULL,dteSystemDate,dteJournalDate,dteRequired,strUserName,strCustName,strSoldTo,strShipTo,strReference,decSubTotal,decVAT,decTotal,NULL,NULL,NULL,strNotes,bitPrinted,bitEmailed,NULL,NULL,strSalesName,strAddInfo,NULL,strCurrency,bitIsForeign,decSubTotalF,decVATF,decTotalF,decExchange,strTerm,intDept,strField1,strField2,strField3,strField4,strField5,strField6,strField7,strField8,strField9,strField10,strField11,strField12,strSubFormated,strVATFormatted,strTotFormatted,dteField13,dteField14,decDiscPerc,decDiscAmt,decDiscAmtF,strDiscFormatted,strOrdFQDocID,strStatusTypeCode,strCNReasonCode,bitBookmark,NULL,NULL,NULL,NULL,strDelMethodCode,decTotalWeight,decTotalVolWeight,decDeliveryCost,decDeliveryCostF,strDeliveryCostFormatted,@revision,dteSystemDate,strUserName,bitIsRepair,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,bitCleared,NULL,NULL,NULL,@module,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL FROM tblOrderDoc WHERE strOrdDocID = @docNumber", values);
+                db.Execute("INSERT INTO tblInvoiceDocREVDT (lngEntID,strInvDocID,intLineNo,strPartNumber,strLocation,strPartDesc,decQty,strUnit,intType,decPriceEaExc,decLineTotExc,decLineTaxAmt,decPriceEaInc,decLineTotInc,strTaxCode,imgTaxObj,strCurrency,bitIsForeign,decPriceEaExcF,decLineTotExcF,decLineTaxAmtF,decEaIncTaxF,decTotIncTaxF,strInvField1,strInvField2,strInvField3,strInvField4,strInvField5,strInvField6,strLineField1,strLineField2,strLineField3,strLineField4,strLineField5,strLineField6,strLineField7,strLineField8,strLineField9,strLineField10,strLineField11,strLineField12,decLineDiscPerc,decLineDiscAmt,decLineDiscAmtF,bitDiscountTax,decStockQty,strStockUnit,decStandardCost,decLastPPUnit,strSalesName,decCOGS,decSOQty,decSOQtyRemain,strPartExtendedDesc,decItemWeight,decVolumetricWeight,bitContainerItem,decBuyQty,decBuyQtyRemain,strBuyUnit,decEaIncTax,decTotIncTax,strOrdSODocID,decStockQtyRemain,decBuyoutCost,decQtyRemaining,intStatus,uidTransactionFieldID,strContBillType,blnAllowAnnualIncrease,intContractPriceIncrease,dtpIncreaseStartDate,dtpSetUpDate,dtpActivationDate,dtpTerminationDate,dtpExpirationDate,dtpBillingSchduleStart,strBillingFrequncy,dtpLastBillDate,dtpNextBillDate,dtpNextInvoiceDate) " +
+                    "SELECT @entID,strOrdDocID,intLineNo,strPartNumber,strLocation,strPartDesc,decQty,strUnit,intType,decPriceEaExc,decLineTotExc,decLineTaxAmt,decPriceEaInc,decLineTotInc,strTaxCode,imgTaxObj,strCurrency,bitIsForeign,decPriceEaExcF,decLineTotExcF,decLineTaxAmtF,decEaIncTaxF,decTotIncTaxF,strInvField1,strInvField2,strInvField3,strInvField4,strInvField5,strInvField6,strLineField1,strLineField2,strLineField3,strLineField4,strLineField5,strLineField6,strLineField7,strLineField8,strLineField9,strLineField10,strLineField11,strLineField12,decLineDiscPerc,decLineDiscAmt,decLineDiscAmtF,bitDiscountTax,decStockQty,strStockUnit,NULL,NULL,strSalesName,NULL,NULL,NULL,strPartExtendedDesc,decItemWeight,decVolumetricWeight,bitContainerItem,NULL,NULL,NULL,NULL,NULL,NULL,decStockQtyRemain,decBuyoutCost,NULL,@status,uidTransactionFieldID,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL FROM tblOrderDocDT WHERE strOrdDocID = @docNumber", values);
+                db.Commit();
+            }
+            return Success;
         }
 
         public string ImportInvoiceDocPDT(InvoiceDocPDTEntity invDocDTEntity, string costCode, int module)
         {
-            throw new NotSupportedException(NotWritten);
+            using (var db = Open(true))
+            {
+                db.Insert("tblInvoiceDocPDT", invDocDTEntity);
+                AllocateToProject(db, module, invDocDTEntity.InvPDocID, invDocDTEntity.LineNo, invDocDTEntity.PartNumber, costCode);
+                db.Commit();
+            }
+            return Success;
         }
 
         public int GetInvoiceDocPCountByVend(string vendName, string vendInvNo)
@@ -828,12 +886,18 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string UpdateCustomersOnOpenSO(string Cust1, string Cust2)
         {
-            throw new NotSupportedException(NotWritten);
+            // The customer's open orders, from every uncleared sales order (type 1), as 001 sums them.
+            Execute("UPDATE tblCustomers SET decOpenOrders = ISNULL((SELECT SUM(ROUND((DTL.decLineTotExc / DTL.decQty) * DTL.decQtyRemaining, 2)) FROM tblOrderDoc HDR INNER JOIN tblOrderDocDT DTL ON HDR.strOrdDocID = DTL.strOrdDocID WHERE HDR.strCustName = @Cust1 AND (HDR.bitCleared = 0) AND (HDR.intDocType = 1)), 0), decOpenOrdersF = ISNULL((SELECT SUM(ROUND((DTL.decLineTotExcF / DTL.decQty) * DTL.decQtyRemaining, 2)) FROM tblOrderDoc HDR INNER JOIN tblOrderDocDT DTL ON HDR.strOrdDocID = DTL.strOrdDocID WHERE HDR.strCustName = @Cust1 AND (HDR.bitCleared = 0) AND (HDR.intDocType = 1)), 0) WHERE strCustName = @Cust2",
+                new { Cust1, Cust2 });
+            return Success;
         }
 
         public string UpdateVendorsOnOpenPO(string Cust1, string Cust2)
         {
-            throw new NotSupportedException(NotWritten);
+            // The vendor's open orders, from every uncleared purchase order (type 1), as 001 sums them.
+            Execute("UPDATE tblVendors SET decOpenOrders = ISNULL((SELECT SUM(ROUND(((DTL.decLineTotExc + DTL.decLineTaxAmt) / DTL.decBuyQty) * DTL.decBuyQtyRemain, 2)) FROM tblOrderDocP HDR INNER JOIN tblOrderDocPDT DTL ON HDR.strOrdPDocID = DTL.strOrdPDocID WHERE HDR.strVendName = @Cust1 AND (HDR.bitCleared = 0) AND (HDR.intDocType = 1)), 0), decOpenOrdersF = ISNULL((SELECT SUM(ROUND(((DTL.decLineTotExcF + DTL.decLineTaxAmtF) / DTL.decBuyQty) * DTL.decBuyQtyRemain, 2)) FROM tblOrderDocP HDR INNER JOIN tblOrderDocPDT DTL ON HDR.strOrdPDocID = DTL.strOrdPDocID WHERE HDR.strVendName = @Cust1 AND (HDR.bitCleared = 0) AND (HDR.intDocType = 1)), 0) WHERE strVendName = @Cust2",
+                new { Cust1, Cust2 });
+            return Success;
         }
 
         public int GetAccountsCount()
@@ -843,7 +907,9 @@ namespace Palladium.BusinessService.ControlPanel
 
         public int GetInventoryCountByType()
         {
-            throw new NotSupportedException(NotWritten);
+            // The items the inventory step converted: the journal items (type 5) the ledger step
+            // makes of the old journal codes do not count.
+            return Scalar<int>("SELECT COUNT(*) FROM tblInv WHERE ISNULL(intType, 0) <> 5");
         }
 
         public string DeleteUtilityAccountSets()
@@ -971,7 +1037,8 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string SaveUtilityVendors(UtilityVendorEntity vendorsEntity)
         {
-            throw new NotSupportedException(NotWritten);
+            Execute("INSERT INTO tblUtilityVendors (strVendName) VALUES (@VendName)", new { vendorsEntity.VendName });
+            return Success;
         }
 
         public string DeleteUtilityInventoryRecords()
@@ -1060,7 +1127,7 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string ImportGLTransHistory(ImportGLTransHistoryEntity importGLTransHistory)
         {
-            throw new NotSupportedException(NotWritten);
+            throw new NotSupportedException(Extractor);
         }
 
         public GLSegmentEntity GetGLAccountSegment()

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 Public Class BaseEntity
     Implements INotifyPropertyChanged
 

@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Holds image bytes and a default-image flag. Only IsDefaultImage raises a change notification.
 ''' </summary>

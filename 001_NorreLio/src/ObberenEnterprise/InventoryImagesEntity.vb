@@ -1,4 +1,4 @@
-Namespace NorreLio.ObberenEnterprise
+Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Holds one image row for a part number. Its setters raise no change notification.
 ''' </summary>

@@ -33,15 +33,15 @@ namespace Palladium.ViewModels.CRM
         public delegate void dlgtOpenActivityGroupAddFrom();
         public event dlgtOpenActivityGroupAddFrom eventOpenActivityGroupAddForm;
 
-        public delegate void dlgtOpenCustomerPickerFrom();
+        public delegate bool dlgtOpenCustomerPickerFrom();
         public event dlgtOpenCustomerPickerFrom eventOpenCustomerPickerForm;
 
         public event dlgtOpenVendorPickerForm eventOpenVendorPickerForm;
 
-        public delegate void dlgtOpenInventoryItemPickerFrom();
+        public delegate bool dlgtOpenInventoryItemPickerFrom();
         public event dlgtOpenInventoryItemPickerFrom eventOpenInventoryItemPickerFrom;
 
-        public delegate void dlgtOpenProjectPickerFrom();
+        public delegate bool dlgtOpenProjectPickerFrom();
         public event dlgtOpenProjectPickerFrom eventOpenProjectPickerFrom;
 
         public event dlgtOpenAddForm eventOpenAddForm;

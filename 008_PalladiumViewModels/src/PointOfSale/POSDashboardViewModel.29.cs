@@ -152,7 +152,7 @@ namespace Palladium.ViewModels.PointOfSale
             }
         }
 
-        public async Task UpdateInventoryImagesAsync()
+        public async Task DownloadAndStoreInventoryImage()
         {
             try
             {

@@ -17,6 +17,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool AllowIncrementalSearch { get; set; }
         public DefaultBoolean AllowAddRows { get; set; } = DefaultBoolean.Default;
         public DefaultBoolean AllowDeleteRows { get; set; } = DefaultBoolean.Default;
+        /// <summary>A cell editor opens with its whole text selected.</summary>
+        public bool AutoSelectAllInEditor { get; set; } = true;
     }
 
     public class GridOptionsView
@@ -81,7 +83,38 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (Appearance.FocusedRow.Options.UseBackColor) table.DefaultCellStyle.SelectionBackColor = Appearance.FocusedRow.BackColor;
             if (Appearance.FocusedRow.Options.UseForeColor) table.DefaultCellStyle.SelectionForeColor = Appearance.FocusedRow.ForeColor;
             if (Appearance.Empty.Options.UseBackColor) table.BackgroundColor = Appearance.Empty.BackColor;
+            table.EditingControlShowing -= SelectAllInEditor;
+            table.EditingControlShowing += SelectAllInEditor;
         }
+
+        void SelectAllInEditor(object sender, DataGridViewEditingControlShowingEventArgs e)
+        {
+            if (OptionsBehavior.AutoSelectAllInEditor && e.Control is TextBoxBase box) box.SelectAll();
+        }
+
+        public bool IsMultiSelect => OptionsSelection.MultiSelect;
+
+        public bool IsRowSelected(int rowHandle) => Array.IndexOf(GetSelectedRows(), rowHandle) >= 0;
+
+        /// <summary>Gives the keyboard focus to the grid control that shows the view.</summary>
+        public void Focus() => GridControl?.Focus();
+
+        /// <summary>Position in the bound list of the row a handle shows (-1 when none).</summary>
+        public int GetDataSourceRowIndex(int rowHandle)
+        {
+            object item = GetRow(rowHandle);
+            var source = GridControl?.GetList();
+            if (item == null || source == null) return -1;
+            if (item is System.Data.DataRowView shown)
+            {
+                for (int i = 0; i < source.Count; i++)
+                    if ((source[i] as System.Data.DataRowView)?.Row == shown.Row) return i;
+                return -1;
+            }
+            return source.IndexOf(item);
+        }
+
+        public int GetFocusedDataSourceRowIndex() => GetDataSourceRowIndex(FocusedRowHandle);
 
         static void Style(DataGridViewCellStyle style, AppearanceObject a)
         {

@@ -90,3 +90,19 @@ namespace System.Windows.Media.Imaging
     {
     }
 }
+
+namespace System.Windows.Resources
+{
+    // The build marks App.exe with the loose content files of its WPF pages; Mono reads the mark when
+    // it loads the assembly's attributes.
+    [AttributeUsage(AttributeTargets.Assembly, AllowMultiple = true)]
+    public sealed class AssemblyAssociatedContentFileAttribute : Attribute
+    {
+        public AssemblyAssociatedContentFileAttribute(string relativeContentFilePath)
+        {
+            RelativeContentFilePath = relativeContentFilePath;
+        }
+
+        public string RelativeContentFilePath { get; }
+    }
+}

@@ -23,6 +23,7 @@ Namespace Forms
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, bitBank, bitInactive, strCurrency) VALUES ('1010', 'Old Savings', 1, 1, 1, 'USD')",
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, bitBank, bitInactive, strCurrency) VALUES ('1100', 'Debtors Control', 1, 0, 0, 'USD')",
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, bitBank, bitInactive, strCurrency) VALUES ('1020', 'Euro Account', 1, 1, 0, 'EUR')")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString() ' as the program does on opening a company
             mSystemVariables.PL_HomeCurrencyCode = "USD"
 
             Using frm As New frmAccountPicker(frmAccountPicker.AcctToFind.Bank, False, False, "", "", mEnums.PL_DepartmentReq.No, Nothing, False, "", Nothing, False)

@@ -1651,7 +1651,8 @@ CREATE TABLE [dbo].[tblInv] (
     [bitInvExtDescOnBRQ] bit NULL DEFAULT 0,
     CONSTRAINT [PK_tblInv] PRIMARY KEY ([strPartNumber]),
     [bitInclInvForecast] bit NULL DEFAULT 0,
-    [bitExclCommission] bit NULL DEFAULT 0
+    [bitExclCommission] bit NULL DEFAULT 0,
+    [bitRequireApproval] bit NULL DEFAULT 0
 )
 GO
 
@@ -2624,12 +2625,16 @@ CREATE TABLE [dbo].[tblInvNumConv] (
 )
 GO
 
+-- tblTaxCodes / tblTaxCodeExt in the column order 001 reads and writes them by position
+-- (frmTaxes: SELECT * FROM tblTaxCodes reads 2 = intAllowedJournals, 3-6 = vendor/customer/payment/
+-- receipt defaults; INSERT INTO tblTaxCodeExt VALUES (code, tax name, status, rate, included,
+-- refundable, updated); winContractBillingInvoices reads tblTaxCodeExt column 3 as the rate).
 CREATE TABLE [dbo].[tblTaxCodeExt] (
     [strTaxCode] nvarchar(100) NULL,
-    [decRate] decimal(19,4) NULL DEFAULT 0,
-    [bitIncluded] bit NULL DEFAULT 0,
     [strTaxName] nvarchar(255) NULL,
     [intStatus] int NULL,
+    [decRate] decimal(19,4) NULL DEFAULT 0,
+    [bitIncluded] bit NULL DEFAULT 0,
     [bitRefundable] bit NULL DEFAULT 0,
     [dteRowUpdated] datetime NULL
 )
@@ -2638,9 +2643,9 @@ GO
 CREATE TABLE [dbo].[tblTaxCodes] (
     [strTaxCode] nvarchar(100) NULL,
     [strDescription] nvarchar(255) NULL,
-    [bitDefCustomers] bit NULL DEFAULT 0,
     [intAllowedJournals] int NULL,
     [bitDefVendors] bit NULL DEFAULT 0,
+    [bitDefCustomers] bit NULL DEFAULT 0,
     [bitDefCBPayments] bit NULL DEFAULT 0,
     [bitDefCBReceipts] bit NULL DEFAULT 0,
     [dteRowUpdated] datetime NULL,
@@ -2872,6 +2877,7 @@ CREATE TABLE [dbo].[tblApproversVendEmpLimits] (
 GO
 
 CREATE TABLE [dbo].[tblAuthorizeReasons] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strAuthReasonCode] nvarchar(100) NULL,
     [strAuthReasonDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0
@@ -3445,6 +3451,7 @@ CREATE TABLE [dbo].[tblContractInvoiceDocSplitPmt] (
 GO
 
 CREATE TABLE [dbo].[tblCreditNoteReasons] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strCNReasonCode] nvarchar(100) NULL,
     [strCNReasonDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
@@ -4411,10 +4418,10 @@ CREATE TABLE [dbo].[tblInvF] (
 GO
 
 CREATE TABLE [dbo].[tblInvGroupSubCat] (
-    [strParentCategory] nvarchar(100) NULL,
-    [strParentSubCategory] nvarchar(100) NULL,
     [strCategory] nvarchar(100) NULL,
     [strDesc] nvarchar(255) NULL,
+    [strParentSubCategory] nvarchar(100) NULL,
+    [strParentCategory] nvarchar(100) NULL,
     [strCatDesc] nvarchar(255) NULL
 )
 GO
@@ -7331,7 +7338,8 @@ CREATE TABLE [dbo].[tblPOSDr] (
     [strLocName] nvarchar(255) NULL,
     [decPettyCash] decimal(19,4) NULL DEFAULT 0,
     [intOverShortAcct] nvarchar(50) NULL,
-    [intOfflineTerminalId] int NULL
+    [intOfflineTerminalId] int NULL,
+    [intPettyCashAcct] nvarchar(50) NULL
 )
 GO
 
@@ -7725,6 +7733,7 @@ CREATE TABLE [dbo].[tblReOrderDocDT] (
 GO
 
 CREATE TABLE [dbo].[tblRepackReasons] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strRepackagingReasonCode] nvarchar(100) NULL,
     [strRepackagingReasonDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0
@@ -7732,8 +7741,9 @@ CREATE TABLE [dbo].[tblRepackReasons] (
 GO
 
 CREATE TABLE [dbo].[tblRequisitionReasons] (
-    [strIRReasonDesc] nvarchar(255) NULL,
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strIRReasonCode] nvarchar(100) NULL,
+    [strIRReasonDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0
 )
 GO
@@ -7777,6 +7787,7 @@ CREATE TABLE [dbo].[tblSalesOrderEDIs] (
 GO
 
 CREATE TABLE [dbo].[tblSalesOrderReasons] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strSOReasonCode] nvarchar(100) NULL,
     [strSOReasonDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
@@ -8010,6 +8021,7 @@ CREATE TABLE [dbo].[tblShipmentsDT] (
 GO
 
 CREATE TABLE [dbo].[tblStatusTypes] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strStatusTypeCode] nvarchar(100) NULL,
     [strStatusTypeDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0,
@@ -21330,9 +21342,9 @@ CREATE TABLE [dbo].[tblWSProcessDocDT] (
     [SalesName] nvarchar(255) NULL,
     [PartDesc] nvarchar(255) NULL,
     [LineTaxAmtF] decimal(19,4) NULL,
-    [TaxObj] nvarchar(255) NULL,
+    [TaxObj] varbinary(max) NULL,
     [BillingMethod] int NULL,
-    [TransactionFieldID] int NULL,
+    [TransactionFieldID] uniqueidentifier NULL,
     [LineTotInc] decimal(19,4) NULL,
     [ItemType] int NULL,
     [LineDiscPerc] decimal(19,4) NULL,
@@ -23242,9 +23254,9 @@ CREATE TABLE [dbo].[tblWSProcessDocREVDT] (
     [SalesName] nvarchar(255) NULL,
     [PartDesc] nvarchar(255) NULL,
     [LineTaxAmtF] decimal(19,4) NULL,
-    [TaxObj] nvarchar(255) NULL,
+    [TaxObj] varbinary(max) NULL,
     [BillingMethod] int NULL,
-    [TransactionFieldID] int NULL,
+    [TransactionFieldID] uniqueidentifier NULL,
     [LineTotInc] decimal(19,4) NULL,
     [ItemType] int NULL,
     [LineDiscPerc] decimal(19,4) NULL,
@@ -23423,89 +23435,3 @@ BEGIN
 END
 GO
 
--- The drawer's petty cash account (frmPOSDrawer "Petty Cash Account", arListPOSDrawers PettyCashAcct), an account string like intOverShortAcct
-ALTER TABLE [dbo].[tblPOSDr] ADD [intPettyCashAcct] nvarchar(50) NULL
-GO
-
--- tblInv.bitRequireApproval: the item may only go on a workshop job once approved (SalesService.GetApprovalForInventory)
-ALTER TABLE [dbo].[tblInv] ADD [bitRequireApproval] bit NULL DEFAULT 0
-GO
-
--- tblTaxCodes / tblTaxCodeExt in the column order 001 reads and writes them by position
--- (frmTaxes: SELECT * FROM tblTaxCodes reads 2 = intAllowedJournals, 3-6 = vendor/customer/payment/
--- receipt defaults; INSERT INTO tblTaxCodeExt VALUES (code, tax name, status, rate, included,
--- refundable, updated); winContractBillingInvoices reads tblTaxCodeExt column 3 as the rate).
-CREATE TABLE [dbo].[tblTaxCodes_Order] (
-    [strTaxCode] nvarchar(100) NULL,
-    [strDescription] nvarchar(255) NULL,
-    [intAllowedJournals] int NULL,
-    [bitDefVendors] bit NULL DEFAULT 0,
-    [bitDefCustomers] bit NULL DEFAULT 0,
-    [bitDefCBPayments] bit NULL DEFAULT 0,
-    [bitDefCBReceipts] bit NULL DEFAULT 0,
-    [dteRowUpdated] datetime NULL,
-    [bitRequiresOrderNumber] bit NULL DEFAULT 0,
-    [strReferenceLabel] nvarchar(100) NULL,
-    [bitSetLength] bit NULL DEFAULT 0,
-    [intMinLength] int NULL,
-    [intMaxLength] int NULL,
-    [bitValidateCharacters] bit NULL DEFAULT 0,
-    [intValidationCharacterType] int NULL
-)
-GO
-INSERT INTO [dbo].[tblTaxCodes_Order] ([strTaxCode], [strDescription], [intAllowedJournals], [bitDefVendors], [bitDefCustomers], [bitDefCBPayments], [bitDefCBReceipts], [dteRowUpdated], [bitRequiresOrderNumber], [strReferenceLabel], [bitSetLength], [intMinLength], [intMaxLength], [bitValidateCharacters], [intValidationCharacterType])
-SELECT [strTaxCode], [strDescription], [intAllowedJournals], [bitDefVendors], [bitDefCustomers], [bitDefCBPayments], [bitDefCBReceipts], [dteRowUpdated], [bitRequiresOrderNumber], [strReferenceLabel], [bitSetLength], [intMinLength], [intMaxLength], [bitValidateCharacters], [intValidationCharacterType] FROM [dbo].[tblTaxCodes]
-GO
-DROP TABLE [dbo].[tblTaxCodes]
-GO
-CREATE TABLE [dbo].[tblTaxCodes] (
-    [strTaxCode] nvarchar(100) NULL,
-    [strDescription] nvarchar(255) NULL,
-    [intAllowedJournals] int NULL,
-    [bitDefVendors] bit NULL DEFAULT 0,
-    [bitDefCustomers] bit NULL DEFAULT 0,
-    [bitDefCBPayments] bit NULL DEFAULT 0,
-    [bitDefCBReceipts] bit NULL DEFAULT 0,
-    [dteRowUpdated] datetime NULL,
-    [bitRequiresOrderNumber] bit NULL DEFAULT 0,
-    [strReferenceLabel] nvarchar(100) NULL,
-    [bitSetLength] bit NULL DEFAULT 0,
-    [intMinLength] int NULL,
-    [intMaxLength] int NULL,
-    [bitValidateCharacters] bit NULL DEFAULT 0,
-    [intValidationCharacterType] int NULL
-)
-GO
-INSERT INTO [dbo].[tblTaxCodes] SELECT * FROM [dbo].[tblTaxCodes_Order]
-GO
-DROP TABLE [dbo].[tblTaxCodes_Order]
-GO
-CREATE TABLE [dbo].[tblTaxCodeExt_Order] (
-    [strTaxCode] nvarchar(100) NULL,
-    [strTaxName] nvarchar(255) NULL,
-    [intStatus] int NULL,
-    [decRate] decimal(19,4) NULL DEFAULT 0,
-    [bitIncluded] bit NULL DEFAULT 0,
-    [bitRefundable] bit NULL DEFAULT 0,
-    [dteRowUpdated] datetime NULL
-)
-GO
-INSERT INTO [dbo].[tblTaxCodeExt_Order] ([strTaxCode], [strTaxName], [intStatus], [decRate], [bitIncluded], [bitRefundable], [dteRowUpdated])
-SELECT [strTaxCode], [strTaxName], [intStatus], [decRate], [bitIncluded], [bitRefundable], [dteRowUpdated] FROM [dbo].[tblTaxCodeExt]
-GO
-DROP TABLE [dbo].[tblTaxCodeExt]
-GO
-CREATE TABLE [dbo].[tblTaxCodeExt] (
-    [strTaxCode] nvarchar(100) NULL,
-    [strTaxName] nvarchar(255) NULL,
-    [intStatus] int NULL,
-    [decRate] decimal(19,4) NULL DEFAULT 0,
-    [bitIncluded] bit NULL DEFAULT 0,
-    [bitRefundable] bit NULL DEFAULT 0,
-    [dteRowUpdated] datetime NULL
-)
-GO
-INSERT INTO [dbo].[tblTaxCodeExt] SELECT * FROM [dbo].[tblTaxCodeExt_Order]
-GO
-DROP TABLE [dbo].[tblTaxCodeExt_Order]
-GO
