@@ -173,6 +173,12 @@ namespace Palladium.Entities
 
     public partial class AccountNamingConCustomEntity : BaseEntity
     {
+        private string _acctType;
+        public string AcctType { get => _acctType; set => Set(ref _acctType, value); }
+        private string _defaultLabel;
+        public string DefaultLabel { get => _defaultLabel; set => Set(ref _defaultLabel, value); }
+        private string _customLabel;
+        public string CustomLabel { get => _customLabel; set => Set(ref _customLabel, value); }
     }
 
     public partial class AccountPickerDisplayEntity : BaseEntity
@@ -2321,8 +2327,10 @@ namespace Palladium.Entities
         public string DiscFormatted { get => _discFormatted; set => Set(ref _discFormatted, value); }
         private bool _inactive;
         public bool Inactive { get => _inactive; set => Set(ref _inactive, value); }
-        private string _subF;
-        public string SubF { get => _subF; set => Set(ref _subF, value); }
+        private decimal _subF;
+        public decimal SubF { get => _subF; set => Set(ref _subF, value); }
+        private string _department;
+        public string Department { get => _department; set => Set(ref _department, value); }
         private decimal _vATF;
         public decimal VATF { get => _vATF; set => Set(ref _vATF, value); }
         private decimal _totalF;

@@ -476,8 +476,8 @@ namespace Palladium.Entities
         public int DelMethod { get => _delMethod; set => Set(ref _delMethod, value); }
         private DateTime _nextInvoiceDate;
         public DateTime NextInvoiceDate { get => _nextInvoiceDate; set => Set(ref _nextInvoiceDate, value); }
-        private long _iD;
-        public long ID { get => _iD; set => Set(ref _iD, value); }
+        private Guid _iD;
+        public Guid ID { get => _iD; set => Set(ref _iD, value); }
         private string _custName;
         public string CustName { get => _custName; set => Set(ref _custName, value); }
     }

@@ -12,7 +12,7 @@ namespace Palladium.BusinessService.AccountsReceivable
     /// </summary>
     public class ContractBillingService : ServiceBase
     {
-        internal const string Map = "strContDocID=ContDocID,dtpField13=Field13,dtpField14=Field14,dtpIncreaseStartDate=IncreaseStartDate,blnAllowAnnualIncrease=AllowAnnualIncrease,bitPrinted=Printed,bitEmailed=Emailed,strDelMetCode=DelMethodCode,decExchange=Exchange";
+        internal const string Map = "strContDocID=ContDocID,dtpField13=Field13,dtpField14=Field14,dtpIncreaseStartDate=IncreaseStartDate,blnAllowAnnualIncrease=AllowAnnualIncrease,bitPrinted=Printed,bitEmailed=Emailed,strDelMetCode=DelMethodCode,decExchange=Exchange,decSubTotalF=SubF";
         internal const string LineMap = "blnAllowAnnualIncrease=AllowAnnualIncrease,bitDiscountTax=DiscountTax,bitDelCost=IsDelCost,decEaIncTaxF=EaIncTaxf";
 
         /// <summary>The last contract number used.</summary>
@@ -43,7 +43,7 @@ namespace Palladium.BusinessService.AccountsReceivable
             return Single<ContractBillEntity>("SELECT * FROM tblContractBill WHERE strContDocID = @SQDoc AND (@SQActive = 0 OR ISNULL(bitInactive, 0) = 0)", new { SQDoc = documentNumber, SQActive = isContract }, Map);
         }
 
-        public ContractBillEntity GetUserData(string docNumber) => Single<ContractBillEntity>("SELECT strContDocID, strUserName, dteSystemDate, dteJournalDate FROM tblContractBill WHERE strContDocID = @SQDoc", new { SQDoc = docNumber }, Map);
+        public ContractBillEntity GetUserData(string docNumber) => Single<ContractBillEntity>("SELECT strContDocID, strUserName, dteSystemDate, dteJournalDate, strDepartment FROM tblContractBill WHERE strContDocID = @SQDoc", new { SQDoc = docNumber }, Map);
 
         /// <summary>The contract's lines with the cost gross profit is worked on.</summary>
         public IEnumerable<ContractBillDTEntity> GetContractBillDTData(string documentNumber, int gpCalcInvLevel, int gpCalcLPP, string location)

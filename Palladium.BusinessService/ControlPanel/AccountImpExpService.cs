@@ -73,9 +73,8 @@ namespace Palladium.BusinessService.ControlPanel
 
         public string GetGLAccountSegment() => Scalar<string>("SELECT TOP 1 strGLAccountSegment FROM tblGLSegmentFormatSetup") ?? string.Empty;
 
-        /// <summary>The account classes with the account type each belongs to (strAcctType, by number or name).</summary>
-        public IEnumerable<AccountClassEntity> GetAccountsClass() => Query<AccountClassEntity>("SELECT intAccClass AS AcctClassID, CASE WHEN strAcctType IN ('1', '2', '3', '4', '5') THEN CAST(strAcctType AS int) " +
-            "WHEN strAcctType LIKE 'Asset%' THEN 1 WHEN strAcctType LIKE 'Liabilit%' THEN 2 WHEN strAcctType LIKE 'Equity%' THEN 3 WHEN strAcctType LIKE 'Revenue%' OR strAcctType LIKE 'Income%' THEN 4 WHEN strAcctType LIKE 'Expense%' THEN 5 ELSE 0 END AS AcctTypeID FROM tblAccountClass ORDER BY intAccClass");
+        /// <summary>The account classes with the account type each belongs to.</summary>
+        public IEnumerable<AccountClassEntity> GetAccountsClass() => Query<AccountClassEntity>("SELECT intAcctClassID, intAcctTypeID FROM tblAccountClass ORDER BY intAcctClassID");
 
         public IEnumerable<AccountEntity> GetAllAccountsList() => new LinkedAccountService().GetAllAccounts();
     }

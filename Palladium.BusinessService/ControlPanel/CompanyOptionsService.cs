@@ -137,15 +137,17 @@ namespace Palladium.BusinessService.ControlPanel
             return Success;
         }
 
-        public IEnumerable<AccountNamingConCustomEntity> GetAccountNamingConvensionData() => Query<AccountNamingConCustomEntity>("SELECT * FROM tbllNamingConvention");
+        /// <summary>The account classes' labels by type (SPLoadListData, as 001's naming grid reads them).</summary>
+        public IEnumerable<AccountNamingConCustomEntity> GetAccountNamingConvensionData() => Query<AccountNamingConCustomEntity>("EXEC SPLoadListData");
 
+        /// <summary>Saves each class's custom label (trimmed; a blank one takes the default label), found by type name and default label.</summary>
         public string AddAccountNamingConvensionData(List<AccountNamingConCustomEntity> accountNamingConCustomEntityList)
         {
             using (var db = Open(true))
             {
-                db.Execute("DELETE FROM tbllNamingConvention");
                 foreach (var convention in accountNamingConCustomEntityList)
-                    db.Insert("tbllNamingConvention", convention);
+                    db.Execute("UPDATE tblAccountClass SET strCustomLabel = @SQstrCustomLabel WHERE intAcctTypeID = (SELECT intAcctTypeID FROM tblAccountType WHERE strAcctType = @SQstrAcctType) AND strDefaultLabel = @SQstrDefaultLabel",
+                        new { SQstrCustomLabel = string.IsNullOrWhiteSpace(convention.CustomLabel) ? convention.DefaultLabel : convention.CustomLabel.Trim(), SQstrAcctType = convention.AcctType, SQstrDefaultLabel = convention.DefaultLabel });
                 db.Commit();
             }
             return Success;

@@ -21,7 +21,7 @@ namespace Palladium.BusinessService.ControlPanel
         /// <summary>The account classes' own captions (tblAccountClass.strCustomLabel) of the retained and current earnings, default bank, AP and AR accounts.</summary>
         public IEnumerable<LinkedAccLabelDynamicEntity> GetLinkAccountsDynamicLabels() =>
             Query<LinkedAccLabelDynamicEntity>("SELECT C.strCustomLabel AS CustomLabel, A.bitLinkREarnings AS LinkREarnings, A.bitLinkCEarnings AS LinkCEarnings, A.bitDefBank AS DefBank, A.bitLinkAP AS LinkAP, A.bitLinkAR AS LinkAR " +
-                "FROM tblAccounts A INNER JOIN tblAccountClass C ON C.intAccClass = A.intAccClass WHERE A.bitLinkREarnings = 1 OR A.bitLinkCEarnings = 1 OR A.bitDefBank = 1 OR A.bitLinkAP = 1 OR A.bitLinkAR = 1");
+                "FROM tblAccounts A INNER JOIN tblAccountClass C ON C.intAcctClassID = A.intAccClass WHERE A.bitLinkREarnings = 1 OR A.bitLinkCEarnings = 1 OR A.bitDefBank = 1 OR A.bitLinkAP = 1 OR A.bitLinkAR = 1");
 
         /// <summary>
         /// Links the accounts of the request (each link to one account, all others cleared). When a

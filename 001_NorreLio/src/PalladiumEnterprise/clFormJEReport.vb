@@ -145,7 +145,7 @@ Public Class clFormJEReport
             rptJournalEntry.DecimalPlaces.Value = CStr(mSystemVariables.PL_CurrencyDecimal)
             rptJournalEntry.Footer.Value = mSystemVariables.PL_ReportFooter
             'report ready, create viewer to show data
-            frmReportViewer.strReportFilterName = strJournalEntriesTransaction
+            frmReportViewer.strReportFilterName = Common.strJournalEntriesTransaction
             frmReportViewer.objUserControl = Me
             ' Run(False) renders every page synchronously before the document goes to the printer.
             ' The viewer form is never shown in this path.
@@ -269,7 +269,7 @@ Public Class clFormJEReport
             rptJournalEntry.DecimalPlaces.Value = CStr(mSystemVariables.PL_CurrencyDecimal)
             rptJournalEntry.Footer.Value = mSystemVariables.PL_ReportFooter
             'report ready, create viewer to show data
-            frmReportViewer.strReportFilterName = strJournalEntriesTransaction
+            frmReportViewer.strReportFilterName = Common.strJournalEntriesTransaction
             frmReportViewer.objUserControl = Me
             If ForPrint Then
                 rptJournalEntry.Run(False)

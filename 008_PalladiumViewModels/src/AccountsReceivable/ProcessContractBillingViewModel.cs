@@ -665,7 +665,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             // non-auto-built lines use GPCalc. Auto-built stock items use
                             // AutoBuildSC. The remaining auto-built lines follow the
                             // last-purchase-price option and the moving-average level.
-                            if (bill.Type == (int)Enums.InvoiceLineType.BuyOut)
+                            if (bill.Type == (int)InvoiceLineType.BuyOut)
                             {
                                 salesEntity.Cost = bill.BuyoutCost;
                             }
@@ -676,7 +676,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 {
                                     gpCostCalc = bill.GPCalc;
                                 }
-                                else if (bill.Type == (int)Enums.InvoiceLineType.StockItem)
+                                else if (bill.Type == (int)InvoiceLineType.StockItem)
                                 {
                                     gpCostCalc = bill.AutoBuildSC;
                                 }
@@ -684,16 +684,16 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 {
                                     switch (salesViewModel.DefaultOptions.GPCalcLPP)
                                     {
-                                        case (int)GPCalcByLastPurchasePriceOption.PartLastCost:
+                                        case (int)GPCalcLPPEnum.LRC:
                                             gpCostCalc = bill.AutoBuildLRC;
                                             break;
-                                        case (int)GPCalcByLastPurchasePriceOption.InventoryAvgCost:
+                                        case (int)GPCalcLPPEnum.SC:
                                             gpCostCalc = bill.AutoBuildSC;
                                             break;
-                                        case (int)GPCalcByLastPurchasePriceOption.InventoryMovingAvg:
+                                        case (int)GPCalcLPPEnum.LRC_Or_SC:
                                             switch (salesViewModel.DefaultOptions.GPCalcInvLevel)
                                             {
-                                                case (int)DefMALevel.OnDefLocation:
+                                                case (int)GPCalcInvLevelEnum.MA_Location:
                                                     if (bill.IsAutoBuildSameLoc == false)
                                                     {
                                                         // Inventory moving average: the larger of the last
@@ -721,7 +721,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                             gpCostCalc = bill.AutoBuildMALocation;
                                                     }
                                                     break;
-                                                case (int)DefMALevel.InAllLocations:
+                                                case (int)GPCalcInvLevelEnum.Main:
                                                     if (bill.AutoBuildLRC > bill.AutoBuildMAMain)
                                                         gpCostCalc = bill.AutoBuildLRC;
                                                     else if (bill.AutoBuildLRC < bill.AutoBuildMAMain)
@@ -736,10 +736,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                     break;
                                             }
                                             break;
-                                        case (int)GPCalcByLastPurchasePriceOption.ProductLineMovingAvg:
+                                        case (int)GPCalcLPPEnum.SC_Or_LRC:
                                             switch (salesViewModel.DefaultOptions.GPCalcInvLevel)
                                             {
-                                                case (int)DefMALevel.OnDefLocation:
+                                                case (int)GPCalcInvLevelEnum.MA_Location:
                                                     if (bill.IsAutoBuildSameLoc == false)
                                                     {
                                                         // Product-line moving average: the moving average is
@@ -760,7 +760,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                             gpCostCalc = bill.AutoBuildMALocation;
                                                     }
                                                     break;
-                                                case (int)DefMALevel.InAllLocations:
+                                                case (int)GPCalcInvLevelEnum.Main:
                                                     if (bill.AutoBuildMAMain == decimal.Zero)
                                                         gpCostCalc = bill.AutoBuildLRC;
                                                     else
@@ -1318,8 +1318,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                     else if (contractBillingLine.ChargeonFreqType == (int)ChargeFrequencyType.Yearly)
                     {
-                        // The yearly frequency adds one month, not twelve.
-                        nextBillingDate = currentBillingDate.AddMonths(1).Date;
+                        nextBillingDate = currentBillingDate.AddMonths(12).Date;
                     }
                 }
             }

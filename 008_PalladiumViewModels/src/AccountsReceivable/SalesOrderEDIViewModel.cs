@@ -687,11 +687,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                 if (File.Exists(filePath) == true)
                 {
                     SalesImportExportViewModel processItem = new SalesImportExportViewModel();
-                    int index = processItem.ItemTypesList.IndexOf("Orders (Vodacom Template)");
+                    int index = processItem.ItemTypesList.IndexOf("Orders (ZENVAFEN EDI)");
                     processItem.SelectedItemType = processItem.ItemTypesList[index];
-                    processItem.LoadSOEdcon(filePath);
+                    processItem.LoadSOZenvafen(filePath);
                     processItem.IsImportPrice = true;
-                    processItem.ImportSOEdcon();
+                    processItem.ImportSOZenvafen();
                 }
                 SetProcessed(fl.FileName);
                 fl.Status = 2;

@@ -1687,7 +1687,7 @@ namespace Palladium.ViewModels.ControlPanel
                 if (++counter == 79)
                     break;
             }
-            SOStandardEntities = new ObservableCollection<OrderDocEntity>(CommonFunctions.ConvertTo<OrderDocEntity>(dt, false, false));
+            SOStandardEntities = new ObservableCollection<OrderDocEntity>(CommonFunctions.ConvertTo<OrderDocEntity>(dt, true, false));
         }
 
         /// <summary>
@@ -2253,6 +2253,7 @@ namespace Palladium.ViewModels.ControlPanel
         {
             try
             {
+                SOZenvafenEntities = new ObservableCollection<SOZenvafenEntity>();
                 if (file == string.Empty)
                 {
 
@@ -2268,6 +2269,7 @@ namespace Palladium.ViewModels.ControlPanel
                     // Update excel worksheet tab in SalesImportExportView
                     if (eventGetWorksheet != null)
                         eventGetWorksheet(file);
+                }
 
                     if (file.Length > 0)
                     {
@@ -2295,7 +2297,7 @@ namespace Palladium.ViewModels.ControlPanel
                         string EDI = string.Empty;
 
                         // Line
-                        for (int row = 1; row < ds.Tables["orderLineItem"].Rows.Count; row++)
+                        for (int row = 1; row <= ds.Tables["orderLineItem"].Rows.Count; row++)
                         {
                             if (row == 1)
                             {
@@ -2397,7 +2399,6 @@ namespace Palladium.ViewModels.ControlPanel
                             }
                         }
                     }
-                }
             }
             catch (Exception ex)
             {

@@ -429,13 +429,13 @@ namespace Palladium.DataAccess.Repository.ControlPanel
 
         /// <summary>
         /// Over the API this calls the item-info route with partNumber and custNumber as path
-        /// segments. Locally it calls the service's GetOrderInfo with those same two values.
+        /// segments. Locally it calls the service's GetItemInfo with those same two values.
         /// </summary>
         public async Task<IEnumerable<SOEdconEntity>> GetItemInfo(string partNumber, string custNumber)
         {
             try
             {
-                var response = SharedConstants.IsApiAvail == true ? await ServiceManager<SOEdconEntity>.GetResponseAsync("SalesImportExport/GetSalesImportExportLoadOrderEdconItemInfo/" + partNumber + "/" + custNumber) : _salesImportExportService.GetOrderInfo(partNumber, custNumber);
+                var response = SharedConstants.IsApiAvail == true ? await ServiceManager<SOEdconEntity>.GetResponseAsync("SalesImportExport/GetSalesImportExportLoadOrderEdconItemInfo/" + partNumber + "/" + custNumber) : _salesImportExportService.GetItemInfo(partNumber, custNumber);
                 return response;
             }
             catch (Exception ex)

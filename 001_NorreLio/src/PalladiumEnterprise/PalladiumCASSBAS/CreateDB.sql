@@ -2571,11 +2571,11 @@ CREATE TABLE [dbo].[tblCustomerCatSec] (
 GO
 
 CREATE TABLE [dbo].[tblAccountClass] (
-    [intAccClass] int NOT NULL,
-    [strAcctType] nvarchar(50) NULL,
+    [intAcctClassID] int NOT NULL,
+    [intAcctTypeID] int NOT NULL,
     [strCustomLabel] nvarchar(100) NULL,
     [strDefaultLabel] nvarchar(100) NULL,
-    CONSTRAINT [PK_tblAccountClass] PRIMARY KEY ([intAccClass])
+    CONSTRAINT [PK_tblAccountClass] PRIMARY KEY ([intAcctClassID])
 )
 GO
 
@@ -2826,7 +2826,8 @@ GO
 
 CREATE TABLE [dbo].[tblAccountType] (
     [strAcctType] nvarchar(100) NULL,
-    [intAcctTypeID] int NULL
+    [intAcctTypeID] int NOT NULL,
+    CONSTRAINT [PK_tblAccountType] PRIMARY KEY ([intAcctTypeID])
 )
 GO
 
@@ -14225,14 +14226,17 @@ BEGIN
 END
 GO
 
--- The account classes with their labels, by type (Assets, Liability, Equity, Revenue, Expense).
+-- The account classes with their labels, by type (Assets, Liability, Equity, Revenue, Expense),
+-- in class order (001's reports index the rows by class number); column 1 is the label
+-- (clCommonFunctions.GetAccountClassNameDBFromId reads it by position).
 CREATE PROCEDURE [dbo].[SPLoadListData]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT [intAccClass], [strAcctType], [strDefaultLabel], ISNULL([strCustomLabel], [strDefaultLabel]) AS [strCustomLabel]
-    FROM [dbo].[tblAccountClass]
-    ORDER BY [intAccClass];
+    SELECT c.[intAcctClassID], ISNULL(c.[strCustomLabel], c.[strDefaultLabel]) AS [strCustomLabel], c.[intAcctTypeID], t.[strAcctType], c.[strDefaultLabel]
+    FROM [dbo].[tblAccountClass] c
+    LEFT JOIN [dbo].[tblAccountType] t ON t.[intAcctTypeID] = c.[intAcctTypeID]
+    ORDER BY c.[intAcctClassID];
 END
 GO
 
@@ -23435,3 +23439,58 @@ BEGIN
 END
 GO
 
+
+-- The account types and classes every company starts with (001's built-in class lists in
+-- ucGLAccountSegmentSetups / ucSegmentedAccountNoBuilder): classes number on across the types,
+-- assets from 0, liabilities from 10, equity from 21, revenue from 29, expenses from 34; the
+-- custom label starts as the default label (frmCompanyOptions' naming save never leaves it blank).
+INSERT INTO [dbo].[tblAccountType] ([strAcctType], [intAcctTypeID]) VALUES (N'Assets', 1), (N'Liability', 2), (N'Equity', 3), (N'Revenue', 4), (N'Expense', 5)
+GO
+INSERT INTO [dbo].[tblAccountClass] ([intAcctClassID], [intAcctTypeID], [strDefaultLabel], [strCustomLabel]) VALUES
+    (0, 1, N'Asset', N'Asset'),
+    (1, 1, N'Cash', N'Cash'),
+    (2, 1, N'Bank', N'Bank'),
+    (3, 1, N'Accounts Receivable', N'Accounts Receivable'),
+    (4, 1, N'Allowance for Bad Debts', N'Allowance for Bad Debts'),
+    (5, 1, N'Inventory', N'Inventory'),
+    (6, 1, N'Investments', N'Investments'),
+    (7, 1, N'Fixed Asset', N'Fixed Asset'),
+    (8, 1, N'Accum. Amort. & Depreciation', N'Accum. Amort. & Depreciation'),
+    (9, 1, N'Other Asset', N'Other Asset'),
+    (10, 2, N'Liability', N'Liability'),
+    (11, 2, N'Cash', N'Cash'),
+    (12, 2, N'Credit Card', N'Credit Card'),
+    (13, 2, N'Accounts Payable', N'Accounts Payable'),
+    (14, 2, N'Other Payable', N'Other Payable'),
+    (15, 2, N'Sales Tax Payable', N'Sales Tax Payable'),
+    (16, 2, N'Payroll Tax Payable', N'Payroll Tax Payable'),
+    (17, 2, N'Employee Deductions Payable', N'Employee Deductions Payable'),
+    (18, 2, N'Income Tax Payable', N'Income Tax Payable'),
+    (19, 2, N'Short Term Debt', N'Short Term Debt'),
+    (20, 2, N'Long Term Debt', N'Long Term Debt'),
+    (21, 3, N'Equity', N'Equity'),
+    (22, 3, N'Cash', N'Cash'),
+    (23, 3, N'Owner/Partner Contributions', N'Owner/Partner Contributions'),
+    (24, 3, N'Owner/Partner Withdrawls', N'Owner/Partner Withdrawls'),
+    (25, 3, N'Share Capital', N'Share Capital'),
+    (26, 3, N'Dividends', N'Dividends'),
+    (27, 3, N'Retained Earnings', N'Retained Earnings'),
+    (28, 3, N'Current Earnings', N'Current Earnings'),
+    (29, 4, N'Revenue (GP)', N'Revenue (GP)'),
+    (30, 4, N'Operating Revenue (GP)', N'Operating Revenue (GP)'),
+    (31, 4, N'Non-Operating Revenue', N'Non-Operating Revenue'),
+    (32, 4, N'Other Revenue', N'Other Revenue'),
+    (33, 4, N'Gain', N'Gain'),
+    (34, 5, N'Expense', N'Expense'),
+    (35, 5, N'Cost of Goods Sold (GP)', N'Cost of Goods Sold (GP)'),
+    (36, 5, N'Operating Expense (GP)', N'Operating Expense (GP)'),
+    (37, 5, N'General & Admin Expense', N'General & Admin Expense'),
+    (38, 5, N'Amort. / Depreciation Expense', N'Amort. / Depreciation Expense'),
+    (39, 5, N'Bad Debt Expense', N'Bad Debt Expense'),
+    (40, 5, N'Employee Benefits', N'Employee Benefits'),
+    (41, 5, N'Payroll Expense', N'Payroll Expense'),
+    (42, 5, N'Interest Expense', N'Interest Expense'),
+    (43, 5, N'Income Tax Expense', N'Income Tax Expense'),
+    (44, 5, N'Non-Operating Expense', N'Non-Operating Expense'),
+    (45, 5, N'Loss', N'Loss')
+GO

@@ -494,16 +494,16 @@ GO
 
 -- Accounts: intAccType 1 assets, 2 liabilities, 3 equity, 4 income, 5 expenses.
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitBank, bitDefBank, bitIsLinkedAccount, bitRecon) VALUES ('1000', 'Bank Account', 1, 1, 2, 'ZAR', 1, 1, 1, 1);
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAR, bitIsLinkedAccount) VALUES ('1100', 'Accounts Receivable', 1, 1, 1, 'ZAR', 1, 1);
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitInventory) VALUES ('1200', 'Inventory', 1, 1, 1, 'ZAR', 1);
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 1, 'ZAR');
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 11, 'ZAR', 1, 1);
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('2400', 'VAT Output', 2, 1, 11, 'ZAR');
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkREarnings, bitIsLinkedAccount) VALUES ('3000', 'Retained Earnings', 3, 1, 21, 'ZAR', 1, 1);
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkCEarnings, bitIsLinkedAccount) VALUES ('3100', 'Current Earnings', 3, 1, 21, 'ZAR', 1, 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAR, bitIsLinkedAccount) VALUES ('1100', 'Accounts Receivable', 1, 1, 3, 'ZAR', 1, 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitInventory) VALUES ('1200', 'Inventory', 1, 1, 5, 'ZAR', 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 9, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 13, 'ZAR', 1, 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('2400', 'VAT Output', 2, 1, 15, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkREarnings, bitIsLinkedAccount) VALUES ('3000', 'Retained Earnings', 3, 1, 27, 'ZAR', 1, 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkCEarnings, bitIsLinkedAccount) VALUES ('3100', 'Current Earnings', 3, 1, 28, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('4000', 'Sales', 4, 1, 30, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 40, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
 GO
 
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)

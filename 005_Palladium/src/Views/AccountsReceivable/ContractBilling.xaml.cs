@@ -148,7 +148,7 @@ namespace Palladium.Views.AccountsReceivable
         private bool ContractBillingViewModel_EventOpenInventoryPickerForm(InventoryTypeFind invType, Int32 row, string fieldName)
         {
             InventoryPickerViewModel inventoryPickerViewModel = new InventoryPickerViewModel(invType, "", _contractBillingViewModel.AutoSearch, true, _contractBillingViewModel.CustomerPriceList);
-            inventoryPickerViewModel.SelectionMode = SelectionType.IsAllowMultiSelect.GetDescriptionAttribute();
+            inventoryPickerViewModel.SelectionMode = SelectionType.MultiSelection.GetDescriptionAttribute();
             inventoryPickerViewModel.InitializeData(true);
             InventoryPicker inventoryPicker = new InventoryPicker(inventoryPickerViewModel);
             if (inventoryPicker.ShowDialog() == true)
