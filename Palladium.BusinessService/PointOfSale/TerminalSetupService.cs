@@ -194,6 +194,10 @@ namespace Palladium.BusinessService.PointOfSale
             string[] table = SyncTable(dataTable.TableName);
             string[] keys = table[2].Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
             string[] columns = dataTable.Columns.Cast<DataColumn>().Select(c => c.ColumnName).ToArray();
+            // Computed columns (tblCoOpts' read-only options) take no values: only the table's stored columns are copied.
+            HashSet<string> stored;
+            using (var db = Open()) stored = new HashSet<string>(db.Values<string>("SELECT name FROM sys.columns WHERE object_id = OBJECT_ID(@SQTable) AND is_computed = 0", new { SQTable = table[0] }), StringComparer.OrdinalIgnoreCase);
+            columns = columns.Where(stored.Contains).ToArray();
             string insert = "INSERT INTO " + table[0] + " (" + string.Join(", ", columns.Select(c => "[" + c + "]")) + ") VALUES (" + string.Join(", ", columns.Select((c, i) => "@p" + i)) + ")";
             string delete = "DELETE FROM " + table[0] + (keys.Length == 0 ? "" : " WHERE " + string.Join(" AND ", keys.Select(k => k + " = @" + k)));
             using (var db = Open(true))

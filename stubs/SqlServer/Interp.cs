@@ -1492,7 +1492,7 @@ sealed partial class Session
                 bool info = table.StartsWith("INFORMATION");
                 Raw(info
                     ? $"CREATE TEMP TABLE {SqlGen.Q(table)} (TABLE_CATALOG NVARCHAR(128) COLLATE TSQL, TABLE_SCHEMA NVARCHAR(128) COLLATE TSQL, TABLE_NAME NVARCHAR(128) COLLATE TSQL, COLUMN_NAME NVARCHAR(128) COLLATE TSQL, ORDINAL_POSITION INT, COLUMN_DEFAULT NVARCHAR(4000), IS_NULLABLE VARCHAR(3), DATA_TYPE NVARCHAR(128) COLLATE TSQL, CHARACTER_MAXIMUM_LENGTH INT, NUMERIC_PRECISION TINYINT, NUMERIC_SCALE INT)"
-                    : $"CREATE TEMP TABLE {SqlGen.Q(table)} (object_id INT, id INT, name NVARCHAR(128) COLLATE TSQL, column_id INT, colid INT, system_type_id INT, user_type_id INT, xtype INT, max_length SMALLINT, length SMALLINT, precision TINYINT, scale TINYINT, is_nullable BIT, is_identity BIT)");
+                    : $"CREATE TEMP TABLE {SqlGen.Q(table)} (object_id INT, id INT, name NVARCHAR(128) COLLATE TSQL, column_id INT, colid INT, system_type_id INT, user_type_id INT, xtype INT, max_length SMALLINT, length SMALLINT, precision TINYINT, scale TINYINT, is_nullable BIT, is_identity BIT, is_computed BIT)");
                 using var cmd = Conn.CreateCommand();
                 cmd.CommandText = "SELECT m.name, p.cid, p.name, p.type, p.\"notnull\", p.dflt_value, p.pk, m.sql FROM main.sqlite_master m, pragma_table_info(m.name) p WHERE m.type IN ('table', 'view') AND m.name NOT LIKE 'sqlite%' AND m.name <> '__tsql_objects'";
                 var rows = new List<object[]>();
@@ -1509,7 +1509,7 @@ sealed partial class Session
                             ("$d", r[5] is DBNull ? null : r[5]), ("$nl", Convert.ToInt64(r[4]) == 1 ? "NO" : "YES"), ("$dt", t.Name), ("$ml", t.Kind == Kind.String ? (object)(long)t.Length : null),
                             ("$p", t.Kind == Kind.Decimal ? (object)(long)t.Precision : null), ("$s", t.Kind == Kind.Decimal ? (object)(long)t.Scale : null));
                     else
-                        Scalar($"INSERT INTO {SqlGen.Q(table)} VALUES ($id, $id, $c, $o, $o, $ty, $ty, $ty, $ml, $ml, $p, $s, $nl, $ident)", ("$ty", (long)(SqlType.TypeIds.TryGetValue(t.Name, out var ti) ? ti : 231)), ("$id", StableHash(tn)), ("$c", cn), ("$o", Convert.ToInt64(r[1]) + 1),
+                        Scalar($"INSERT INTO {SqlGen.Q(table)} VALUES ($id, $id, $c, $o, $o, $ty, $ty, $ty, $ml, $ml, $p, $s, $nl, $ident, 0)", ("$ty", (long)(SqlType.TypeIds.TryGetValue(t.Name, out var ti) ? ti : 231)), ("$id", StableHash(tn)), ("$c", cn), ("$o", Convert.ToInt64(r[1]) + 1),
                             ("$ml", (long)maxLen), ("$p", (long)t.Precision), ("$s", (long)t.Scale), ("$nl", Convert.ToInt64(r[4]) == 1 ? 0L : 1L), ("$ident", identity ? 1L : 0L));
                 }
                 break;

@@ -365,7 +365,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 if (contractBillTypes != null && (contractBillTypes.IsLimitOccurrence == true && processCount >= contractBillTypes.LimitOccurrenceTimes))
                 {
-                    System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ContractBillingOccurrenceLimit, contractDocID, SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxIcon.Warning));
+                    System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ContractBillingOccurrenceLimit, contractDocID), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 }
 
             }
@@ -1379,7 +1379,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                 if (contractBillTypes != null && (contractBillTypes.IsLimitOccurrence == true && totalProcessCount >= contractBillTypes.LimitOccurrenceTimes))
                                 {
-                                    System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ContractBillingOccurrenceLimit, contractId, SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxIcon.Warning));
+                                    System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ContractBillingOccurrenceLimit, contractId), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                 }
                             }
                         }

@@ -110,7 +110,6 @@ namespace Palladium.ViewModels.Inventory
                 line.Description = item.Description;
                 // Cost at the location: value over on hand (4 places); nothing on hand: the last paid price.
                 line.UnitCost = ext != null && ext.OnHand != 0 ? Math.Round(ext.Value / ext.OnHand, 4) : item.LastPPUnit;
-                line.Amount = Math.Round(line.Qty * line.UnitCost, 2);
                 if (line == InvAdjustmentsDocEntities.Last())
                 {
                     InvAdjustmentsDocEntities.Add(new InvAdjustmentsDocEntity());
