@@ -27,22 +27,6 @@ using Palladium.Entities.YodleeEntities;
 
 namespace Palladium.Entities
 {
-    public partial class ImageDataDetail : BaseEntity
-    {
-        private int _imageID;
-        public int ImageID { get => _imageID; set => Set(ref _imageID, value); }
-        private bool _isDefaultImage;
-        public bool IsDefaultImage { get => _isDefaultImage; set => Set(ref _isDefaultImage, value); }
-        private byte _imageByte;
-        public byte ImageByte { get => _imageByte; set => Set(ref _imageByte, value); }
-        private int _tempImageID;
-        public int TempImageID { get => _tempImageID; set => Set(ref _tempImageID, value); }
-        private byte _f1TemplateByte;
-        public byte F1TemplateByte { get => _f1TemplateByte; set => Set(ref _f1TemplateByte, value); }
-        private byte _f2TemplateByte;
-        public byte F2TemplateByte { get => _f2TemplateByte; set => Set(ref _f2TemplateByte, value); }
-    }
-
     public partial class ImageDataEntity : BaseEntity
     {
         public ImageDataEntity()
