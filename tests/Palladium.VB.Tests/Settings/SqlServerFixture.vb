@@ -10,6 +10,9 @@ Imports System.Text.RegularExpressions
 Imports System.Threading
 Imports Xunit
 
+' Windows Forms on Mono is not safe to drive from several threads at once: the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Namespace Settings
 
     Public NotInheritable Class SqlServerFixture
