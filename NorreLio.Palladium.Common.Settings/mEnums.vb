@@ -636,9 +636,10 @@ Public Module mEnums
         ControlInvCost = 3
     End Enum
 
+    ''' <summary>Account types of the income statement, numbered as tblAccountType / PL_AccountType (Revenue 4, Expense 5).</summary>
     Public Enum AccountTypes
-        Revenue = 0
-        COGS = 1
+        Revenue = 4
+        COGS = 5
     End Enum
 
 End Module

@@ -23,6 +23,9 @@ namespace Palladium.BusinessService
         {
         }
 
+        /// <summary>The company's own details (tblCompany), its name as CompanyName.</summary>
+        public CompanyEntity GetCompanyInfo() => Single<CompanyEntity>("SELECT TOP 1 *, strName AS CompanyName FROM tblCompany", null, "imgLogo=Logo");
+
         /// <summary>
         /// The picker's customers: active only when asked, in the currency, of categories the user
         /// may see, matching the search text, with orders or a balance (Option), the national

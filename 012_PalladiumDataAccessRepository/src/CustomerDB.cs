@@ -76,6 +76,16 @@ namespace Palladium.DataAccess.Repository
         }
 
         /// <summary>
+        /// The company's own details (name, address, logo).
+        /// </summary>
+        public async Task<CompanyEntity> GetCompanyInfo()
+        {
+            if (SharedConstants.IsApiAvail)
+                return await ServiceManager<CompanyEntity>.GetSingleResponseAsync("Customer/GetCompanyInfo");
+            return _customerService.GetCompanyInfo();
+        }
+
+        /// <summary>
         /// To Get the customer Data
         /// </summary>
         /// <param name="getCustomerDataSetEntity"></param>

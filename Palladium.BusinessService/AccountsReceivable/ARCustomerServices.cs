@@ -46,9 +46,8 @@ namespace Palladium.BusinessService.AccountsReceivable
     }
 
     /// <summary>Order forms sent to customers: the items they buy, at their prices and tax, with their discount matrices.</summary>
-    public class CustomerOrderFormSendService : ServiceBase
+    public partial class CustomerOrderFormSendService : ServiceBase
     {
-        public IEnumerable<CustomerEntity> GetCustomerInfo(bool isCheckedInActive, string searchText, string strPricelist) => new CustomerPricelistSendService().SearchCustomerForPricelistsSend(isCheckedInActive, searchText, strPricelist);
 
         public IEnumerable<CustomerEntity> GetCustomers() => Query<CustomerEntity>("SELECT strCustName AS CustomerName, strCustDesc AS CustomerDesc, strEmail AS Email, strPricelist AS Pricelist, strTaxCode AS TaxCode, strMatrixType AS MatrixType FROM tblCustomers WHERE ISNULL(bitInactive, 0) = 0 ORDER BY strCustName");
 

@@ -7,7 +7,7 @@ namespace Palladium.BusinessService.HelperService
     /// check KenyaConfigurationType for the plug-in or the integration way); null when the table holds
     /// no row.
     /// </summary>
-    public class KenyaTaxHelper : ServiceBase
+    public partial class KenyaTaxHelper : ServiceBase
     {
         public EFDRegisterConfigKenyaEntity kenyaESDSettings { get; set; }
 

@@ -16,6 +16,9 @@ namespace Microsoft.Office.Interop.Excel
     public enum XlHAlign { xlHAlignCenter = -4108, xlHAlignGeneral = 1, xlHAlignLeft = -4131, xlHAlignRight = -4152 }
     public enum XlVAlign { xlVAlignBottom = -4107, xlVAlignCenter = -4108, xlVAlignTop = -4160 }
     public enum XlLineStyle { xlContinuous = 1, xlDash = -4115, xlDot = -4118, xlDouble = -4119, xlLineStyleNone = -4142 }
+    public enum XlFileFormat { xlOpenXMLWorkbook = 51 }
+    public enum XlSaveAsAccessMode { xlExclusive = 3 }
+    public enum XlReferenceStyle { xlA1 = 1 }
 
     public interface _Application
     {
@@ -241,9 +244,9 @@ namespace Microsoft.Office.Interop.Excel
 
         internal Range RangeOf(object Cell1, object Cell2)
         {
-            string a = Cell1 is Range r1 ? r1.Address : Convert.ToString(Cell1);
+            string a = Cell1 is Range r1 ? r1.get_Address(false, false) : Convert.ToString(Cell1);
             if (Cell2 == null) return new Range(Sheet, Sheet.Range(a));
-            string b = Cell2 is Range r2 ? r2.Address : Convert.ToString(Cell2);
+            string b = Cell2 is Range r2 ? r2.get_Address(false, false) : Convert.ToString(Cell2);
             return new Range(Sheet, Sheet.Range(a + ":" + b));
         }
 
@@ -280,6 +283,16 @@ namespace Microsoft.Office.Interop.Excel
         internal Range(IXLWorksheet ws, IXLRange block) { _ws = ws; Block = block; }
 
         public string Address => Block.RangeAddress.ToString();
+
+        /// <summary>The block's A1 address, "$" before the row and/or column when asked absolute (so "$G$14:$G$33", or "A1" for one cell).</summary>
+        public string get_Address(object RowAbsolute = null, object ColumnAbsolute = null, XlReferenceStyle ReferenceStyle = XlReferenceStyle.xlA1, object External = null, object RelativeTo = null)
+        {
+            bool row = !(RowAbsolute is bool r) || r, column = !(ColumnAbsolute is bool c) || c;
+            string Cell(IXLAddress a) => (column ? "$" : "") + a.ColumnLetter + (row ? "$" : "") + a.RowNumber;
+            var first = Block.RangeAddress.FirstAddress;
+            var last = Block.RangeAddress.LastAddress;
+            return Cell(first) + (first.RowNumber == last.RowNumber && first.ColumnNumber == last.ColumnNumber ? "" : ":" + Cell(last));
+        }
         public int Row => Block.RangeAddress.FirstAddress.RowNumber;
         public int Column => Block.RangeAddress.FirstAddress.ColumnNumber;
         public int Count => _part == Part.Rows ? Block.RowCount() : _part == Part.Columns ? Block.ColumnCount() : Block.RowCount() * Block.ColumnCount();
@@ -386,6 +399,7 @@ namespace Microsoft.Office.Interop.Excel
                 {
                     case null: cv = Blank.Value; break;
                     case DBNull _: cv = Blank.Value; break;
+                    case string f when f.StartsWith("=") && f.Length > 1: foreach (var cell in Each()) cell.FormulaA1 = f.Substring(1); return;
                     case string s: cv = s; break;
                     case bool b: cv = b; break;
                     case DateTime d: cv = d; break;

@@ -56,7 +56,7 @@ Partial Public Class arBudgetsDept
     Private WithEvents SumofPeriod101 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofPeriod111 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents SumofPeriod121 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Friend WithEvents DsBudgets1 As NorreLio.PalladiumEnterprise.dsBudgets
+    Friend WithEvents DsBudgets1 As Global.Palladium.Reports.dsBudgets
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Period As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents Period1 As GrapeCity.ActiveReports.SectionReportModel.Parameter
@@ -140,7 +140,7 @@ Partial Public Class arBudgetsDept
         Me.SumofPeriod101 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofPeriod111 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.SumofPeriod121 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
-        Me.DsBudgets1 = New NorreLio.PalladiumEnterprise.dsBudgets()
+        Me.DsBudgets1 = New Global.Palladium.Reports.dsBudgets()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.Period1 = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -45,7 +45,7 @@ Partial Public Class arCustPricelist
 		Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
 		Me.GroupNameCategory1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
 		Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-		Me.DsCustPricelist1 = New NorreLio.PalladiumEnterprise.dsCustPricelist()
+		Me.DsCustPricelist1 = New Global.Palladium.Reports.dsCustPricelist()
 		Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
 		Me.CustomerName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()

@@ -439,18 +439,6 @@ Partial Public Class dsPurchInv
             Me.EndInit
         End Sub
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTAddCostsRowChanging As tblInvoiceDocPDTAddCostsRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTAddCostsRowChanged As tblInvoiceDocPDTAddCostsRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTAddCostsRowDeleting As tblInvoiceDocPDTAddCostsRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTAddCostsRowDeleted As tblInvoiceDocPDTAddCostsRowChangeEventHandler
-        
     End Class
     
 End Class

@@ -38,7 +38,7 @@ Partial Class frmSales
         Me.txtLPONumber = New System.Windows.Forms.TextBox()
         Me.lblLPONumber = New System.Windows.Forms.Label()
         Me.chkPODRequired = New System.Windows.Forms.CheckBox()
-        Me.dtpReqDate = New Palladium.Controls.ExtendedDateTimePicker()
+        Me.dtpReqDate = New Global.Palladium.Controls.ExtendedDateTimePicker()
         Me.cboRevisionNumbers = New System.Windows.Forms.ComboBox()
         Me.btnRevisionNumberDetails = New System.Windows.Forms.Button()
         Me.txtAddInfo = New System.Windows.Forms.TextBox()

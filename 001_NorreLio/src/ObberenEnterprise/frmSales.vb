@@ -29,7 +29,7 @@ Partial Public Class frmSales
     Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
     Friend WithEvents txtCustNumber As System.Windows.Forms.TextBox
     Friend WithEvents flxSales As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents dtpReqDate As Palladium.Controls.ExtendedDateTimePicker
+    Friend WithEvents dtpReqDate As Global.Palladium.Controls.ExtendedDateTimePicker
     Friend WithEvents btnCRM As ToolStripButton
 
     ''' <summary>

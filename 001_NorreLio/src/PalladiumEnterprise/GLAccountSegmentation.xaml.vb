@@ -8,25 +8,15 @@ Namespace NorreLio.PalladiumEnterprise
 
 #Region " Class Level Declarations "
 
-        Friend WithEvents cboFormat1 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat2 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat3 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat4 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat5 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat6 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat7 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat8 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat9 As System.Windows.Controls.ComboBox
 
-        Friend WithEvents cboFormat10 As System.Windows.Controls.ComboBox
 
 #End Region
 

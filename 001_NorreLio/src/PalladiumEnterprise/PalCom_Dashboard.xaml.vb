@@ -11,7 +11,6 @@ Partial Public Class ucDash_AccountsPayable
     ''' The group boxes are registered by name in this control's name scope. Registering a name that
     ''' is already there throws, which is why each box is registered only when it is first created.
     ''' </summary>
-    Friend WithEvents flcDashboard As FlowLayoutControl
 
     Private gbPurchases As DevExpress.Xpf.LayoutControl.GroupBox 'Purchases Filters
     Private gbPurchasesMix As DevExpress.Xpf.LayoutControl.GroupBox 'Purchases Mix Filters

@@ -159,7 +159,7 @@ Public Class winContractType
     ''' <summary>
     ''' Every keystroke reloads the list and replaces the table, so unsaved grid edits are lost.
     ''' </summary>
-    Private Sub txtSearch_TextChanged(sender As Object, e As Controls.TextChangedEventArgs)
+    Private Sub txtSearch_TextChanged(sender As Object, e As Windows.Controls.TextChangedEventArgs)
         RefreshForm()
     End Sub
 

@@ -17,25 +17,6 @@ Partial Public Class arProjActVSBudget
     Private WithEvents GroupHeader1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents Label15 As GrapeCity.ActiveReports.SectionReportModel.Label
     Private WithEvents GroupFooter1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Private Property CostValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property CostBudgetValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property CostVarianceValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property RevenueValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property RevenueBudgetValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property RevenueVarianceValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofCostValue2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofCostBudgetValue2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofCostVarianceValue2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofRevenueValue2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofRevenueBudgetValue2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofRevenueVarianceValue2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property Text2 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Private Property SumofCostBudgetValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofCostValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofCostVarianceValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofRevenueValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofRevenueBudgetValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private Property SumofRevenueVarianceValue1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
 
     Private Sub GroupHeaderSection1_Format(sender As Object, e As EventArgs) Handles GroupHeaderSection1.Format
         ' Runs once per project group, giving a heading such as "P100 - Warehouse".

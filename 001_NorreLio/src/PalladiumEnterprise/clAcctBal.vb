@@ -179,7 +179,7 @@ Class clAcctLegend
     ''' Pass blnTrans True when the shared connection has a pending transaction. SqlClient refuses
     ''' to run a command on such a connection unless the command is enlisted in that transaction.
     ''' </summary>
-    Sub New(ByVal blnTrans As Boolean, ByVal Trans As SqlClient.SqlTransaction)
+    Sub New(Optional ByVal blnTrans As Boolean = False, Optional ByVal Trans As SqlClient.SqlTransaction = Nothing)
         Dim OpenedHere As Boolean = False
         Try
             If cn.State <> ConnectionState.Open Then

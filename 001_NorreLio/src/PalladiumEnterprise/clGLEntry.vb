@@ -3,7 +3,7 @@ Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise
 
-Friend Class clGLEntry
+Partial Friend Class clGLEntry
     Friend Enum JournalModule
         aecjm_GeneralJournal = 0
         aecjm_VendorsAndPurchases = 1

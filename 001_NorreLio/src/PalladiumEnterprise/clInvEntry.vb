@@ -2605,7 +2605,7 @@ Friend Class clInvEntry
     ''' Adding lines come first, then removing lines. Example: with 3 adding and 2 removing, indexes
     ''' 0 to 2 are adding and 3 to 4 are removing 0 to 1.
     ''' </summary>
-    Default Friend ReadOnly Property Entries(ByVal Index As Integer) As clInvEntryLine
+    Default Friend ReadOnly Property Item(ByVal Index As Integer) As clInvEntryLine
         Get
             If Index <= AddingEntries.Count - 1 Then
                 Return AddingEntries(Index)

@@ -360,12 +360,6 @@ Partial Public Class dsDeliveryAdvice
         <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
         Public Event tblManBOMCompInvRowChanged As tblManBOMCompInvRowChangeEventHandler
 
-        <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Event tblManBOMCompInvRowDeleting As tblManBOMCompInvRowChangeEventHandler
-
-        <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Event tblManBOMCompInvRowDeleted As tblManBOMCompInvRowChangeEventHandler
-
         <System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
         Public Overloads Sub AddtblManBOMCompInvRow(ByVal row As tblManBOMCompInvRow)

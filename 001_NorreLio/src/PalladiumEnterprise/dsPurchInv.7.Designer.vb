@@ -2,11 +2,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class dsPurchInv
     Inherits Global.System.Data.DataSet
     
-    '''<summary>
-    '''Represents the strongly named DataTable class.
-    '''</summary>
-    <Global.System.Serializable(),  _
-     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
     Partial Public Class tblInvoiceDocPDTBinDataTable
         Inherits Global.System.Data.TypedTableBase(Of tblInvoiceDocPDTBinRow)
         

@@ -57,10 +57,10 @@ Public Class frmAccountPicker
     Private ReadOnly lstGridAccounts As List(Of String)
     Private lstAccounts As New List(Of AccountPickerDisplayEntity)
 
-    Public Sub New(ByVal ToFind As AcctToFind, ByVal ShowLastYear As Boolean, ByVal ShowDepartments As Boolean, ByVal ShowForeignCurrency As String,
-                   ByVal SearchString As String, ByVal DepartmentRequired As mEnums.PL_DepartmentReq, ByVal RevaluationDate As Date,
-                   ByVal ForeignCurrencyRevaluation As Boolean, ByVal ForeignCustsOnlyCurrency As String, ByVal GridAccounts As List(Of String),
-                   ByVal CheckBoxSelect As Boolean)
+    Public Sub New(ByVal ToFind As AcctToFind, Optional ByVal ShowLastYear As Boolean = False, Optional ByVal ShowDepartments As Boolean = False, Optional ByVal ShowForeignCurrency As String = "",
+                   Optional ByVal SearchString As String = "", Optional ByVal DepartmentRequired As mEnums.PL_DepartmentReq = mEnums.PL_DepartmentReq.None, Optional ByVal RevaluationDate As Date = Nothing,
+                   Optional ByVal ForeignCurrencyRevaluation As Boolean = False, Optional ByVal ForeignCustsOnlyCurrency As String = "", Optional ByVal GridAccounts As List(Of String) = Nothing,
+                   Optional ByVal CheckBoxSelect As Boolean = False)
         InitializeComponent()
         atfToFind = ToFind
         blnShowLastYear = ShowLastYear

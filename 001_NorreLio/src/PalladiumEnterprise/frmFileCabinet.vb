@@ -273,7 +273,7 @@ Public Class frmFileCabinet
             'now have the blob, save to file
             'determine file Size
             Dim FileSize As Long
-            FileSize = UBound(BlobBuffer)
+            FileSize = BlobBuffer.Length
             Dim fsInStream As New FileStream(TargetPath, System.IO.FileMode.Create, FileAccess.Write)
             fsInStream.Write(BlobBuffer, 0, CInt(FileSize))
             fsInStream.Close()

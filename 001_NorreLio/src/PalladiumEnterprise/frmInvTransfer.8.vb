@@ -310,14 +310,6 @@ Partial Public Class frmInvTransfer
         End If
     End Sub
 
-    ''' <summary>
-    ''' Selects which location's bin and assignment lists a helper updates.
-    ''' </summary>
-    Private Enum TransferType As Integer
-        FromBin = 0
-        ToBin = 1
-    End Enum
-
 #Region "Bin Location"
 
     Private Sub AdjustPreviousLocationQty(row As Integer, type As TransferType)

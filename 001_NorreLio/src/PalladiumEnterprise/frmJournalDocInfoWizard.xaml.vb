@@ -4,7 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmJournalDocInfoWizard
     Inherits System.Windows.Window
 
-    Private dal As Palladium.DAL.DAL = New Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+    Private dal As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
     Public btnClicked As String
     Public blnCancelClicked As Boolean = False
     Private mdtpJournalDate As DateTime

@@ -3,7 +3,6 @@ Imports C1.C1Excel
 Imports C1.Win.C1FlexGrid
 Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Controls
-Imports RENNOLIA = Palladium.DataAccess.Layer
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureBOM

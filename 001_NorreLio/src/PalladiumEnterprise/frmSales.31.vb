@@ -18,9 +18,6 @@ Namespace NorreLio.PalladiumEnterprise
 
         Private lngNextRCNumber As Long
 
-        Private blnSoToInvoice As Boolean, _
-                blnQuoteToInvoice As Boolean, _
-                blnSONumberInv As Boolean
 
         Private strSONumberInv As String
 

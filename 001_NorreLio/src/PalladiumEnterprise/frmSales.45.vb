@@ -3,7 +3,6 @@ Imports Palladium.BusinessService
 Imports MySql.Data
 Imports MySql.Data.MySqlClient
 Imports C1.Win.C1Ribbon
-Imports Interop
 Imports System.Net.Mail
 Imports C1.Win.C1Pdf
 Imports MimeKit

@@ -43,7 +43,7 @@ Partial Public Class frmSales
 
     'Credit Note Related Functions
 
-    Private Function GetUsersToWhomSendNotification(strCurrentDocNumber As String, intGroupId As Integer, intPriority As Integer, intLastPriority As Integer, intDocStatus As Integer) As Data.DataTable
+    Private Function GetUsersToWhomSendNotification(strCurrentDocNumber As String, intGroupId As Integer, intPriority As Integer, intLastPriority As Integer, intDocStatus As Integer) As System.Data.DataTable
         Dim dbconnected As Boolean = False
         If cn.State <> ConnectionState.Open Then
             cn.Open()
@@ -58,7 +58,7 @@ Partial Public Class frmSales
             strNextUserName = secondcmd.ExecuteScalar
         End If
 
-        Dim dtUserNames As New Data.DataTable
+        Dim dtUserNames As New System.Data.DataTable
 
         dtUserNames.Columns.Add("strEmail", GetType(String))
         dtUserNames.Columns.Add("strCellNumber", GetType(String))
@@ -79,7 +79,7 @@ Partial Public Class frmSales
 
         Dim thirdcmd As New SqlCommand("Select tblOrderDoc.dteSystemDate , tblOrderDoc.strUserName, tblOrderDoc.decTotal, tblUsers.strEmail, tblUsers.strCellNumber, tblOrderDoc.strCustName As strCustNumber , tblCustomers.strCustDesc As strCustName FROM tblOrderDoc LEFT JOIN tblUsers On tblOrderDoc.strUserName = tblUsers.strUserName INNER JOIN tblCustomers On tblOrderDoc.strCustName = tblCustomers.strCustName WHERE tblOrderDoc.strOrdDocID = @SQLDocID", cn)
         thirdcmd.Parameters.AddWithValue("@SQLDocID", strCurrentDocNumber)
-        Dim dtrecord As New Data.DataTable
+        Dim dtrecord As New System.Data.DataTable
         Using da As New SqlDataAdapter(thirdcmd)
             da.Fill(dtrecord)
         End Using
@@ -107,7 +107,7 @@ Partial Public Class frmSales
             End If
             Return dtUserNames
         Else
-            Dim dttable As New Data.DataTable
+            Dim dttable As New System.Data.DataTable
             ' get GMs email to whom notification would be send
             thirdcmd = New SqlCommand("Select dteSystemDate , strUsername, decTotal, ISNULL(( SELECT PreferredNotification FROM tblApprovalsDocLimit WHERE intApproverGroupId = @SQLGroupID And priorityLevel = @SQLPriority), '') AS strPreferredNotification ,( SELECT tblUsers.strEmail FROM tblApprovalsDocLimit JOIN tblUsers ON tblApprovalsDocLimit.strUserName = tblUsers.strUserName WHERE intApproverGroupId = @SQLGroupID AND priorityLevel = @SQLPriority ) AS strEmail ,( SELECT tblUsers.strCellNumber FROM tblApprovalsDocLimit JOIN tblUsers ON tblApprovalsDocLimit.strUserName = tblUsers.strUserName WHERE intApproverGroupId = @SQLGroupID AND priorityLevel = @SQLPriority ) AS strCellNumber ,tblOrderDoc.strCustName AS strCustNumber ,tblCustomers.strCustDesc AS strCustName FROM tblOrderDoc INNER JOIN tblCustomers ON tblOrderDoc.strCustName = tblCustomers.strCustName WHERE strOrdDocID = @SQLDocID", cn)
             thirdcmd.Parameters.AddWithValue("@SQLDocID", strCurrentDocNumber)

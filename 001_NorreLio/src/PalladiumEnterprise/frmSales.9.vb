@@ -42,7 +42,7 @@ Partial Public Class frmSales
 #Region "Form Level Code"
 
     'this object must be used by all the child classes of this parent class as most the required options are taken from here
-    Public DefaultOptions As Palladium.Entities.CoOptEntity
+    Public DefaultOptions As Global.Palladium.Entities.CoOptEntity
 
     ''' <summary>
     ''' Clears the form, lets the user pick source documents for the current transaction type, loads

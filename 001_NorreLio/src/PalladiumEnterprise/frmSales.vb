@@ -196,7 +196,6 @@ Partial Public Class frmSales
     Friend formPaymentPlanDeposit As New frmPaymentPlanDeposit(False) '11-Sep-2020 - PC005321
     Friend blnIsSplitPmtUsed As Boolean = False '15-Sep-2020 - PC005321
     Dim blnAutoInvokeSplitPmt As Boolean = False '16-Sep-2020 - PC005321
-    Dim blnLoadingInv As Boolean = False '13-Oct-2020 - PC005421
     Dim strOnAccount As String = "On Account"
     Dim blnLoading As Boolean = False 'GP007196 - tender defaulting
 

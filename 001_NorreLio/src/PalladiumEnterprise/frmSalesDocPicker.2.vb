@@ -17,8 +17,7 @@ Partial Friend Class frmSalesDocPicker
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Read by the caller after OK. This form sets it only when exactly one row is checked with
-    ''' multiple selection allowed.
+    ''' Read by the caller after OK. This form sets it when exactly one row is checked.
     ''' </summary>
 
     Private Sub frmSalesDocPicker_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -414,11 +413,12 @@ Partial Friend Class frmSalesDocPicker
             End If
         Next iCheckCount
 
-        If Not blnAllowMultiple Then
-            If Not blnSelected Then
+        ' A single-selection picker with nothing ticked cancels; otherwise the ticked document is
+        ' handed back below (the single-selection branch takes a lone tick).
+        If Not blnAllowMultiple AndAlso Not blnSelected Then
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
                 Me.Close()
-            End If
+                Exit Sub
         Else
             If blnAllowMultiple Then
                 ' Converting more than one document is refused if any checked one passes

@@ -272,10 +272,10 @@ Partial Friend Class frmSalesDocPicker
         ' are added.
         flxSalesDoc.Rows.Count = 1
 
-        Dim SelectedSalesOrderDTDetailsList As New List(Of ConvertSalesOrderDTDetails)
+        Dim SelectedSalesOrderDTDetailsList As New List(Of Global.Palladium.DAL.Models.Tables.ConvertSalesOrderDTDetails)
         SelectedSalesOrderDTDetailsList = dal.ucGetSalesOrderConvertDetails(OrderNos)
 
-        Dim salesOrderDTDetails As New ConvertSalesOrderDTDetails
+        Dim salesOrderDTDetails As New Global.Palladium.DAL.Models.Tables.ConvertSalesOrderDTDetails
 
         If SelectedSalesOrderDTDetailsList.Count > 0 Then
 

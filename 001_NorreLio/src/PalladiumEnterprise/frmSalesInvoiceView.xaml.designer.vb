@@ -9,7 +9,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField4 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField5 control.
@@ -18,7 +17,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField5 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField6 control.
@@ -27,7 +25,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField6 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField7 control.
@@ -36,7 +33,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField7 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField8 control.
@@ -45,7 +41,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField8 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField9 control.
@@ -54,7 +49,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField9 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField10 control.
@@ -63,7 +57,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField10 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField11 control.
@@ -72,7 +65,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField11 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField12 control.
@@ -81,7 +73,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField12 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField13 control.
@@ -90,7 +81,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField13 As System.Windows.Controls.Label
     
     '''<summary>
     '''lblField14 control.
@@ -99,7 +89,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblField14 As System.Windows.Controls.Label
     
     '''<summary>
     '''txtField1 control.
@@ -108,7 +97,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField1 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField2 control.
@@ -117,7 +105,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField2 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField3 control.
@@ -126,7 +113,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField3 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField4 control.
@@ -135,7 +121,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField4 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField5 control.
@@ -144,7 +129,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField5 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField6 control.
@@ -153,7 +137,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField6 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField7 control.
@@ -162,7 +145,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField7 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField8 control.
@@ -171,7 +153,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField8 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField9 control.
@@ -180,7 +161,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField9 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField10 control.
@@ -189,7 +169,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField10 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField11 control.
@@ -198,7 +177,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField11 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtField12 control.
@@ -207,7 +185,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtField12 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''dtpField13 control.
@@ -216,7 +193,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpField13 As System.Windows.Controls.DatePicker
     
     '''<summary>
     '''dtpField14 control.
@@ -225,7 +201,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpField14 As System.Windows.Controls.DatePicker
     
     '''<summary>
     '''txtNotes control.
@@ -234,7 +209,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtNotes As System.Windows.Controls.TextBlock
     
     '''<summary>
     '''tbContDetails control.
@@ -243,7 +217,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents tbContDetails As System.Windows.Controls.TabItem
     
     '''<summary>
     '''GroupBox3 control.
@@ -252,7 +225,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents GroupBox3 As System.Windows.Controls.GroupBox
     
     '''<summary>
     '''lblContractTemplate control.
@@ -261,7 +233,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblContractTemplate As System.Windows.Controls.Label
     
     '''<summary>
     '''cboContratType control.
@@ -270,7 +241,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents cboContratType As System.Windows.Controls.ComboBox
     
     '''<summary>
     '''lblSetUpDate control.
@@ -279,7 +249,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblSetUpDate As System.Windows.Controls.Label
     
     '''<summary>
     '''dtpSetUpDate control.
@@ -288,7 +257,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpSetUpDate As DevExpress.Xpf.Editors.DateEdit
     
     '''<summary>
     '''GroupBox4 control.
@@ -297,7 +265,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents GroupBox4 As System.Windows.Controls.GroupBox
     
     '''<summary>
     '''lblBillingSchedule control.
@@ -306,7 +273,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblBillingSchedule As System.Windows.Controls.Label
     
     '''<summary>
     '''lblBillingEndDate control.
@@ -315,7 +281,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblBillingEndDate As System.Windows.Controls.Label
     
     '''<summary>
     '''lblBillingPeriod control.
@@ -324,7 +289,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblBillingPeriod As System.Windows.Controls.Label
     
     '''<summary>
     '''cboFrequency control.
@@ -333,7 +297,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents cboFrequency As System.Windows.Controls.ComboBox
     
     '''<summary>
     '''lblNextBillingDate control.
@@ -342,7 +305,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblNextBillingDate As System.Windows.Controls.Label
     
     '''<summary>
     '''dtpBillingSheduleDate control.
@@ -351,7 +313,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpBillingSheduleDate As DevExpress.Xpf.Editors.DateEdit
     
     '''<summary>
     '''dtpBillingEndDate control.
@@ -360,7 +321,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpBillingEndDate As DevExpress.Xpf.Editors.DateEdit
     
     '''<summary>
     '''dtpNextBillingDate control.
@@ -369,7 +329,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpNextBillingDate As DevExpress.Xpf.Editors.DateEdit
     
     '''<summary>
     '''GroupBox5 control.
@@ -378,7 +337,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents GroupBox5 As System.Windows.Controls.GroupBox
     
     '''<summary>
     '''chkIncrease control.
@@ -387,7 +345,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents chkIncrease As System.Windows.Controls.CheckBox
     
     '''<summary>
     '''lblBillTo control.
@@ -396,7 +353,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblBillTo As System.Windows.Controls.Label
     
     '''<summary>
     '''txtContractPrice control.
@@ -405,7 +361,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtContractPrice As System.Windows.Controls.TextBox
     
     '''<summary>
     '''lblIncreaseStartDate control.
@@ -414,7 +369,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblIncreaseStartDate As System.Windows.Controls.Label
     
     '''<summary>
     '''dtpIncreaseStartDate control.
@@ -423,7 +377,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents dtpIncreaseStartDate As DevExpress.Xpf.Editors.DateEdit
     
     '''<summary>
     '''lblVATNo control.
@@ -432,7 +385,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblVATNo As System.Windows.Controls.Label
     
     '''<summary>
     '''lblDepartment control.
@@ -441,7 +393,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblDepartment As System.Windows.Controls.Label
     
     '''<summary>
     '''lblExchange control.
@@ -450,7 +401,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblExchange As System.Windows.Controls.Label
     
     '''<summary>
     '''lblSalesPerson2 control.
@@ -459,7 +409,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblSalesPerson2 As System.Windows.Controls.Label
     
     '''<summary>
     '''txtVATNo control.
@@ -468,7 +417,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtVATNo As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtDepartment control.
@@ -477,7 +425,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtDepartment As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtTerms control.
@@ -486,7 +433,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtTerms As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtExchange control.
@@ -495,7 +441,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtExchange As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtSalesPerson2 control.
@@ -504,7 +449,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtSalesPerson2 As System.Windows.Controls.TextBox
     
     '''<summary>
     '''lblCNReason control.
@@ -513,7 +457,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblCNReason As System.Windows.Controls.Label
     
     '''<summary>
     '''lblStatus control.
@@ -522,7 +465,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblStatus As System.Windows.Controls.Label
     
     '''<summary>
     '''lblSalesPerson control.
@@ -531,7 +473,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblSalesPerson As System.Windows.Controls.Label
     
     '''<summary>
     '''txtCNReason control.
@@ -540,7 +481,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtCNReason As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtStatusType control.
@@ -549,7 +489,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtStatusType As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtSalesPerson control.
@@ -558,7 +497,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtSalesPerson As System.Windows.Controls.TextBox
     
     '''<summary>
     '''lblDeliveryMethod control.
@@ -567,7 +505,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lblDeliveryMethod As System.Windows.Controls.Label
     
     '''<summary>
     '''txtMarginTotal control.
@@ -576,7 +513,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtMarginTotal As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtWeightCL control.
@@ -585,7 +521,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtWeightCL As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtDelMethods control.
@@ -594,7 +529,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtDelMethods As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtVolumetricCL control.
@@ -603,7 +537,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtVolumetricCL As System.Windows.Controls.TextBox
     
     '''<summary>
     '''lowerAlternate2 control.
@@ -612,7 +545,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents lowerAlternate2 As System.Windows.Controls.Grid
     
     '''<summary>
     '''txtDiscountPerc control.
@@ -621,7 +553,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtDiscountPerc As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtDiscountVAT control.
@@ -630,7 +561,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtDiscountVAT As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtSubTotal control.
@@ -639,7 +569,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtSubTotal As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtDiscount control.
@@ -648,7 +577,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtDiscount As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtDeliveryCost control.
@@ -657,7 +585,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtDeliveryCost As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtVAT control.
@@ -666,7 +593,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtVAT As System.Windows.Controls.TextBox
     
     '''<summary>
     '''txtTotal control.
@@ -675,7 +601,6 @@ Partial Class frmSalesInvoiceView
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Friend WithEvents txtTotal As System.Windows.Controls.TextBox
     
 End Class
 End Namespace

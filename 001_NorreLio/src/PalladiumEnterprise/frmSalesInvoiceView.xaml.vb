@@ -98,66 +98,9 @@ Partial Public Class frmSalesInvoiceView
     ''' these fields moves its handlers from the old control to the new one, and assigning Nothing
     ''' detaches them.
     ''' </summary>
-    Friend WithEvents ToolStripButtonUserEntered As System.Windows.Controls.Button
-    Friend WithEvents lblDocType As System.Windows.Controls.Label
-    Friend WithEvents lblCust As System.Windows.Controls.Label
-    Friend WithEvents txtCustNumber As System.Windows.Controls.TextBox
-    Friend WithEvents txtCustomerInfo As System.Windows.Controls.TextBox
-    Friend WithEvents txtDelLocations As System.Windows.Controls.TextBox
-    Friend WithEvents txtShipTo As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsAccBalance As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsOpenOrders As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsOpenQuotes As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsCreditAvailable As System.Windows.Controls.TextBox
-    Friend WithEvents Alternate As System.Windows.Controls.Grid
-    Friend WithEvents lblDate As System.Windows.Controls.Label
-    Friend WithEvents lblCCDate As System.Windows.Controls.Label
-    Friend WithEvents lblRequired As System.Windows.Controls.Label
-    Friend WithEvents lblDocForm As System.Windows.Controls.Label
-    Friend WithEvents txtDocNumber As System.Windows.Controls.TextBox
-    Friend WithEvents txtRevisionNumber As System.Windows.Controls.TextBox
-    Friend WithEvents dtpDocDate As System.Windows.Controls.DatePicker
-    Friend WithEvents dtpCCDate As System.Windows.Controls.DatePicker
-    Friend WithEvents dtpReqDate As System.Windows.Controls.DatePicker
-    Friend WithEvents txtReference As System.Windows.Controls.TextBox
-    Friend WithEvents txtAddInfo As System.Windows.Controls.TextBox
-    Friend WithEvents stkDocForm As System.Windows.Controls.StackPanel
-    Friend WithEvents txtDocForm As System.Windows.Controls.TextBox
-    Friend WithEvents chkAll As System.Windows.Controls.CheckBox
-    Friend WithEvents chkBitInactive As System.Windows.Controls.CheckBox
-    Friend WithEvents Alternate2 As System.Windows.Controls.Grid
-    Friend WithEvents lblContractCreateDate As System.Windows.Controls.Label
-    Friend WithEvents txtDocNumber1 As System.Windows.Controls.TextBox
-    Friend WithEvents cboRevisionNumbers1 As System.Windows.Controls.TextBox
-    Friend WithEvents dtpCreateDate As DevExpress.Xpf.Editors.DateEdit
-    Friend WithEvents txtReferrence As System.Windows.Controls.TextBox
-    Friend WithEvents txtAddInfo1 As System.Windows.Controls.TextBox
-    Friend WithEvents chkBitInactive1 As System.Windows.Controls.CheckBox
     ''' <summary>
     ''' The GridColumn fields below are the columns of this grid. Their field names do not show
     ''' which data field each one displays.
     ''' </summary>
-    Friend WithEvents flxRevisionDetails As DevExpress.Xpf.Grid.GridControl
-    Friend WithEvents Number As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Location As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Description As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Qty As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Unit As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Price As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Discount As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Margin As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents TaxCode As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Tax As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents Amount As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents intType As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents imgTaxObj As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents GPCalc As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents TaxObject As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents decLastPPUnit As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents lblField1 As System.Windows.Controls.Label
-    Friend WithEvents lblField2 As System.Windows.Controls.Label
-    Friend WithEvents lblField3 As System.Windows.Controls.Label
-    Friend WithEvents tslMainCoName As System.Windows.Controls.Label
-    Friend WithEvents tslCoName As System.Windows.Controls.TextBlock
 End Class
 End Namespace

@@ -72,6 +72,46 @@ Partial Public Class ucAssetBuildingLocations
 
     End Sub
 
+    ''' <summary>
+    ''' Opens the selected building location in the dialog and saves the changes under its id,
+    ''' reopening the dialog after a failed save as New does.
+    ''' </summary>
+    Private Sub mnuEdit_Click(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles mnuEdit.Click
+        If Me.dgItems.SelectedItems.Count = 0 Then Return
+
+        Dim parenForm As New frmAssetBuildingLocation
+        Dim locationBuilding As AssetLocationBuilding
+        Try
+            locationBuilding = dal.AssetLocationBuildings_Select(TryCast(Me.dgItems.SelectedItem, AssetLocationBuilding).lngID.Value)
+            parenForm.ucAssetBuildingLocation.LocationLngId = locationBuilding.lngID.Value
+            parenForm.ucAssetBuildingLocation.txtBuilding.Text = locationBuilding.strBuildingName
+            parenForm.ucAssetBuildingLocation.txtFloor.Text = locationBuilding.strFloor
+            parenForm.ucAssetBuildingLocation.txtRoom.Text = locationBuilding.strRoom
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+            Return
+        End Try
+
+        Do
+            Try
+                If parenForm.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Do
+
+                locationBuilding.strBuildingName = parenForm.ucAssetBuildingLocation.txtBuilding.Text
+                locationBuilding.strFloor = parenForm.ucAssetBuildingLocation.txtFloor.Text
+                locationBuilding.strRoom = parenForm.ucAssetBuildingLocation.txtRoom.Text
+
+                dal.AssetLocationBuildings_Save(locationBuilding)
+                mSystemVariables.MainForm.RefreshAllForms()
+                RefreshForm()
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+                Continue Do
+            End Try
+
+            Exit Do
+        Loop
+    End Sub
+
     Private Sub mnuDelete_Click(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles mnuDelete.Click
 
         If Me.dgItems.SelectedItems.Count = 0 Then

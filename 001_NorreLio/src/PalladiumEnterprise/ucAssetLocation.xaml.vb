@@ -33,7 +33,7 @@ Public Class ucAssetLocation
     End Sub
 
     Private Sub UserControl_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
-        dal = New DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString())
+        dal = New DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
         ' The owning Windows Forms form is found through the ElementHost that holds this control's
         ' window handle.
         Dim hwndSource As HwndSource = TryCast(PresentationSource.FromVisual(Me), HwndSource)

@@ -51,7 +51,7 @@ Partial Public Class ucAssetTypes
             For Each AssetType_in As Global.Palladium.DAL.AssetType In AssetTypes
 
                 Dim AssetType As New AssetTypeExt
-                AssetType = CopyBasePropertiesToDerivedClass(AssetType_in, AssetType)
+                AssetType = General.CopyBasePropertiesToDerivedClass(AssetType_in, AssetType)
                 ' Each row costs two extra account lookups. For example, 50 types make 1 search
                 ' plus 100 lookups, or 101 calls per refresh.
                 AssetType.DepreciationAccount = mDal.Accounts_Select(AssetType_in.intDepAccNo).strDesc
@@ -148,6 +148,87 @@ Partial Public Class ucAssetTypes
             Exit Do
         Loop
 
+    End Sub
+
+    ''' <summary>
+    ''' Opens the selected asset type in the asset type dialog and saves the changes, reopening
+    ''' the dialog after a failed save as New does.
+    ''' </summary>
+    Private Sub mnuEdit_Click(sender As Object, e As RoutedEventArgs) Handles mnuEdit.Click
+        If dgItems.SelectedItems.Count = 0 Then Exit Sub
+
+        Dim frmAssetType As New frmAssetType
+        Try
+            Dim item As Global.Palladium.DAL.AssetType = mDal.AssetTypes_Select(TryCast(dgItems.SelectedItem, Global.Palladium.DAL.AssetType).strCode)
+            With frmAssetType.ucAssetType
+                .txtCode.Text = item.strCode
+                .txtDescription.Text = item.strDescription
+                .txtDepAccNo.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(item.intDepAccNo)
+                .txtExpAccNo.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(item.intExpAccNo)
+                .txtAssetAccNo.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(item.intAssetAccNo)
+                .txtRepairAccNo.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(item.intRepairAccNo)
+                .txtProfitLossOnSaleAccNo.Text = Settings.mSysFunctions.GetAccountNumberForDisplay(item.strProfitLossOnSaleAccNo)
+                ' A method change clears its row's GL and NBV ticks, so the methods go in first.
+                .cboMethodOther1.SelectedValue = If(item.strDepreciationCode1, "")
+                .cboMethodOther2.SelectedValue = If(item.strDepreciationCode2, "")
+                .cboMethodOther3.SelectedValue = If(item.strDepreciationCode3, "")
+                .cboMethodOther4.SelectedValue = If(item.strDepreciationCode4, "")
+                .cboMethodOther5.SelectedValue = If(item.strDepreciationCode5, "")
+                .chkMethodOther1.IsChecked = item.blnUpdateGLCode1
+                .chkMethodOther2.IsChecked = item.blnUpdateGLCode2
+                .chkMethodOther3.IsChecked = item.blnUpdateGLCode3
+                .chkMethodOther4.IsChecked = item.blnUpdateGLCode4
+                .chkMethodOther5.IsChecked = item.blnUpdateGLCode5
+                .chkNBVDisplay1.IsChecked = item.blnNBVDisplay1
+                .chkNBVDisplay2.IsChecked = item.blnNBVDisplay2
+                .chkNBVDisplay3.IsChecked = item.blnNBVDisplay3
+                .chkNBVDisplay4.IsChecked = item.blnNBVDisplay4
+                .chkNBVDisplay5.IsChecked = item.blnNBVDisplay5
+                .chkInactive.IsChecked = item.bitInactive
+            End With
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+            Exit Sub
+        End Try
+
+        Do
+            Try
+                If frmAssetType.ShowDialog() <> DialogResult.OK Then Exit Sub
+                Dim AssetType As New Global.Palladium.DAL.AssetType
+                With frmAssetType.ucAssetType
+                    AssetType.strCode = .txtCode.Text
+                    AssetType.strDescription = .txtDescription.Text
+                    AssetType.intDepAccNo = Settings.mSysFunctions.GetAccountNumber(.txtDepAccNo.Text)
+                    AssetType.intExpAccNo = Settings.mSysFunctions.GetAccountNumber(.txtExpAccNo.Text)
+                    AssetType.intAssetAccNo = Settings.mSysFunctions.GetAccountNumber(.txtAssetAccNo.Text)
+                    AssetType.intRepairAccNo = Settings.mSysFunctions.GetAccountNumber(.txtRepairAccNo.Text)
+                    AssetType.strProfitLossOnSaleAccNo = Settings.mSysFunctions.GetAccountNumber(.txtProfitLossOnSaleAccNo.Text)
+                    If CStr(.cboMethodOther1.SelectedValue).Length > 0 Then AssetType.strDepreciationCode1 = CStr(.cboMethodOther1.SelectedValue)
+                    If CStr(.cboMethodOther2.SelectedValue).Length > 0 Then AssetType.strDepreciationCode2 = CStr(.cboMethodOther2.SelectedValue)
+                    If CStr(.cboMethodOther3.SelectedValue).Length > 0 Then AssetType.strDepreciationCode3 = CStr(.cboMethodOther3.SelectedValue)
+                    If CStr(.cboMethodOther4.SelectedValue).Length > 0 Then AssetType.strDepreciationCode4 = CStr(.cboMethodOther4.SelectedValue)
+                    If CStr(.cboMethodOther5.SelectedValue).Length > 0 Then AssetType.strDepreciationCode5 = CStr(.cboMethodOther5.SelectedValue)
+                    AssetType.blnUpdateGLCode1 = .chkMethodOther1.IsChecked
+                    AssetType.blnUpdateGLCode2 = .chkMethodOther2.IsChecked
+                    AssetType.blnUpdateGLCode3 = .chkMethodOther3.IsChecked
+                    AssetType.blnUpdateGLCode4 = .chkMethodOther4.IsChecked
+                    AssetType.blnUpdateGLCode5 = .chkMethodOther5.IsChecked
+                    AssetType.blnNBVDisplay1 = .chkNBVDisplay1.IsChecked
+                    AssetType.blnNBVDisplay2 = .chkNBVDisplay2.IsChecked
+                    AssetType.blnNBVDisplay3 = .chkNBVDisplay3.IsChecked
+                    AssetType.blnNBVDisplay4 = .chkNBVDisplay4.IsChecked
+                    AssetType.blnNBVDisplay5 = .chkNBVDisplay5.IsChecked
+                    AssetType.bitInactive = .chkInactive.IsChecked
+                End With
+                mDal.AssetTypes_Save(AssetType)
+                mSystemVariables.MainForm.RefreshAllForms()
+                RefreshForm()
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+                Continue Do
+            End Try
+            Exit Do
+        Loop
     End Sub
 
     Private Sub mnuDelete_Click(sender As Object, e As RoutedEventArgs) Handles mnuDelete.Click

@@ -144,13 +144,13 @@ Partial Class ucBatchLabelPrinting
         ' only until the first 0 entry has been met. The selection is reassigned for each listed
         ' entry.
         For intCount As Integer = 0 To oFormLabelDocSets.Count - 1
-            If oFormLabelDocSets.Item(intCount).GlobalDoc = 0 Then
-                cboLabels.Items.Add(oFormLabelDocSets.Item(intCount).Name)
-                cboLabels.SelectedItem = IIf(oFormLabelDocSets.Item(intCount).DocDefault, oFormLabelDocSets.Item(intCount).Name, "")
+            If oFormLabelDocSets(intCount).GlobalDoc = 0 Then
+                cboLabels.Items.Add(oFormLabelDocSets(intCount).Name)
+                cboLabels.SelectedItem = IIf(oFormLabelDocSets(intCount).DocDefault, oFormLabelDocSets(intCount).Name, "")
                 If boolFound = False Then boolFound = True
-            ElseIf oFormLabelDocSets.Item(intCount).GlobalDoc = -1 And boolFound = False Then
-                cboLabels.Items.Add(oFormLabelDocSets.Item(intCount).Name)
-                cboLabels.SelectedItem = IIf(oFormLabelDocSets.Item(intCount).DocDefault, oFormLabelDocSets.Item(intCount).Name, "")
+            ElseIf oFormLabelDocSets(intCount).GlobalDoc = -1 And boolFound = False Then
+                cboLabels.Items.Add(oFormLabelDocSets(intCount).Name)
+                cboLabels.SelectedItem = IIf(oFormLabelDocSets(intCount).DocDefault, oFormLabelDocSets(intCount).Name, "")
             End If
         Next
 
@@ -278,15 +278,15 @@ Partial Class ucBatchLabelPrinting
                 strForm = clForms.LBL
                 strPrinter = clForms.PrinterLBL
             Else
-                strForm = oFormLabelDocSets.Item(CStr(cboLabels.SelectedItem)).Form
-                strPrinter = oFormLabelDocSets.Item(CStr(cboLabels.SelectedItem)).Printer
+                strForm = oFormLabelDocSets(CStr(cboLabels.SelectedItem)).Form
+                strPrinter = oFormLabelDocSets(CStr(cboLabels.SelectedItem)).Printer
             End If
 
             Dim cryRpt As New ReportDocument
             ' Each label opens the report from a temporary copy of the file.
             cryRpt.Load(strForm, OpenReportMethod.OpenReportByTempCopy)
 
-            Dim DAL As New DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+            Dim DAL As New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
 
             Dim ds As New dsProdLabels
 
@@ -1063,14 +1063,14 @@ Partial Class ucBatchLabelPrinting
             strForm = clForms.LBL
             strPrinter = clForms.PrinterLBL
         Else
-            strForm = oFormLabelDocSets.Item(CStr(cboLabels.SelectedItem)).Form
-            strPrinter = oFormLabelDocSets.Item(CStr(cboLabels.SelectedItem)).Printer
+            strForm = oFormLabelDocSets(CStr(cboLabels.SelectedItem)).Form
+            strPrinter = oFormLabelDocSets(CStr(cboLabels.SelectedItem)).Printer
         End If
 
         Dim cryRpt As New ReportDocument
         cryRpt.Load(strForm, OpenReportMethod.OpenReportByTempCopy)
 
-        Dim DAL As New DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+        Dim DAL As New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
 
         Dim ds As New dsProdLabels
 
@@ -1847,7 +1847,7 @@ Partial Class ucBatchLabelPrinting
                 preLabelQty = New List(Of LabelPrintingSerialEntity)()
             End If
 
-            Dim DAL As New DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+            Dim DAL As New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Dim bulkItems As New List(Of LabelPrintingSerialEntity)
             If Not isBulkLabelPrinting Then
                 ' Without Print Price the DAL gets an empty price list and period and False. With

@@ -66,6 +66,47 @@ Partial Public Class ucCostTypes
     End Sub
 
 
+    ''' <summary>
+    ''' Opens the selected cost type in the cost type dialog and saves the changes, retrying after
+    ''' a failed save as New does.
+    ''' </summary>
+    Private Sub mnuEdit_Click(sender As Object, e As RoutedEventArgs) Handles mnuEdit.Click
+
+        If dgItems.SelectedItems.Count = 0 Then Exit Sub
+
+        Dim ctp As New frmCostType
+        Try
+            Dim item As CostType = dataLayer.CostTypes_Select(TryCast(dgItems.SelectedItem, CostType).strCode)
+            ctp.ucCostType.txtCode.Text = item.strCode
+            ctp.ucCostType.txtDescription.Text = item.strDescription
+            ctp.ucCostType.txtUOM.Text = item.strUOM
+            ctp.ucCostType.chkInactive.IsChecked = item.bitInactive
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+            Exit Sub
+        End Try
+        Do
+            Try
+                If ctp.ShowDialog <> Forms.DialogResult.OK Then
+                    Exit Do
+                End If
+                Dim editedCostType As New CostType
+                editedCostType.strCode = ctp.ucCostType.txtCode.Text
+                editedCostType.strDescription = ctp.ucCostType.txtDescription.Text
+                editedCostType.strUOM = ctp.ucCostType.txtUOM.Text
+                editedCostType.bitInactive = ctp.ucCostType.chkInactive.IsChecked
+                dataLayer.CostTypes_Save(editedCostType)
+                mSystemVariables.MainForm.RefreshAllForms()
+                RefreshForm()
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+                Continue Do
+            End Try
+            Exit Do
+        Loop
+
+    End Sub
+
     Private Sub mnuDelete_Click(sender As Object, e As RoutedEventArgs) Handles mnuDelete.Click
 
         If dgItems.SelectedItems.Count = 0 Then Exit Sub

@@ -196,17 +196,6 @@ Namespace NorreLio.PalladiumEnterprise
 
 #End Region
 
-        Friend WithEvents ucDash_ARControl As ucDash_AR
-        Friend WithEvents tbCustomerCategory As System.Windows.Controls.TextBlock
-        Friend WithEvents cboCustomerCategory As System.Windows.Controls.ComboBox
-        Friend WithEvents tbCustomers As System.Windows.Controls.TextBlock
-        Friend WithEvents cboCustomers As DevExpress.Xpf.Grid.LookUp.LookUpEdit
-        Friend WithEvents btnRefreshAllWidgets As System.Windows.Controls.Button
-        Friend WithEvents expAddWidgets As System.Windows.Controls.Expander
-        Friend WithEvents lstBoxAddWidgets As ListBoxEdit
-        Friend WithEvents btnSaveWidgets As System.Windows.Controls.Button
-        Friend WithEvents btnCancelWidgets As System.Windows.Controls.Button
-        Friend WithEvents flcDashboard As DevExpress.Xpf.LayoutControl.FlowLayoutControl
 
         Public Sub New()
             InitializeComponent()

@@ -335,7 +335,7 @@ Partial Public Class ucDash_AccountsPayable
     Private Sub btnRefresh_Click(sender As Object, e As RoutedEventArgs)
         ' The button's DataContext is a ButtonInfo whose Tag names the widget. A missing
         ' DataContext does nothing.
-        Dim btnClicked As ButtonInfo = CType(sender, Controls.Button).DataContext
+        Dim btnClicked As ButtonInfo = CType(sender, Windows.Controls.Button).DataContext
         If Not btnClicked Is Nothing Then
             Dim strbtnTag As String = btnClicked.Tag.ToString
             ' Refreshing a widget uses the same Save…Settings routine that the settings toggle
@@ -359,7 +359,7 @@ Partial Public Class ucDash_AccountsPayable
     ''' step with the dashboard.
     ''' </summary>
     Private Sub btnRemove_Click(sender As Object, e As RoutedEventArgs)
-        Dim btnClicked As ButtonInfo = CType(sender, Controls.Button).DataContext
+        Dim btnClicked As ButtonInfo = CType(sender, Windows.Controls.Button).DataContext
         If Not btnClicked Is Nothing Then
             Dim strbtnTag As String = btnClicked.Tag.ToString
             If StrComp(strbtnTag, APOpenOrders_GroupBoxName_Tag, CompareMethod.Text) = 0 Then

@@ -42,20 +42,20 @@ Partial Public Class ucDash_AccountsPayable
 
 #End Region
 
-    Private tgbEditSettings As New Controls.Primitives.ToggleButton()
+    Private tgbEditSettings As New Windows.Controls.Primitives.ToggleButton()
 
-    Private btnRefresh As New Controls.Button()
-    Private btnRemove As New Controls.Button()
+    Private btnRefresh As New Windows.Controls.Button()
+    Private btnRemove As New Windows.Controls.Button()
 
 #Region "AP Open Orders Child Elements"
 
-    Private svAPOpenOrders As New Controls.ScrollViewer
-    Private spAPOpenOrders As New Controls.StackPanel
-    Private gridAPOpenOrdersFilter As New Controls.Grid
+    Private svAPOpenOrders As New Windows.Controls.ScrollViewer
+    Private spAPOpenOrders As New Windows.Controls.StackPanel
+    Private gridAPOpenOrdersFilter As New Windows.Controls.Grid
     Private dpAPOpenOrdersReqFromDate As New DevExpress.Xpf.Editors.DateEdit
     Private dpAPOpenOrdersReqToDate As New DevExpress.Xpf.Editors.DateEdit
-    Private rdbOpenOrderAll As New Controls.RadioButton
-    Private rdbOpenOrderCustom As New Controls.RadioButton
+    Private rdbOpenOrderAll As New Windows.Controls.RadioButton
+    Private rdbOpenOrderCustom As New Windows.Controls.RadioButton
     Private tableAPOpenOrdersView As New DevExpress.Xpf.Grid.TableView
     Private gcAPOpenOrders As New DevExpress.Xpf.Grid.GridControl
     Private dtAPOpenOrders As New DataTable
@@ -66,13 +66,13 @@ Partial Public Class ucDash_AccountsPayable
 
 #Region "AP Open Quotes Child Elements"
 
-    Private svAPOpenQuotes As New Controls.ScrollViewer
-    Private spAPOpenQuotes As New Controls.StackPanel
-    Private gridAPOpenQuotesFilter As New Controls.Grid
+    Private svAPOpenQuotes As New Windows.Controls.ScrollViewer
+    Private spAPOpenQuotes As New Windows.Controls.StackPanel
+    Private gridAPOpenQuotesFilter As New Windows.Controls.Grid
     Private dpAPOpenQuotesReqFromDate As New DevExpress.Xpf.Editors.DateEdit
     Private dpAPOpenQuotesReqToDate As New DevExpress.Xpf.Editors.DateEdit
-    Private rdbOpenQuotesAll As New Controls.RadioButton
-    Private rdbOpenQuotesCustom As New Controls.RadioButton
+    Private rdbOpenQuotesAll As New Windows.Controls.RadioButton
+    Private rdbOpenQuotesCustom As New Windows.Controls.RadioButton
     Private tableAPOpenQuotesView As New DevExpress.Xpf.Grid.TableView
     Private gcAPOpenQuotes As New DevExpress.Xpf.Grid.GridControl
 
@@ -82,11 +82,11 @@ Partial Public Class ucDash_AccountsPayable
 
 #Region "Purchases Child Elements"
 
-    Private svPurchases As New Controls.ScrollViewer
-    Private spPurchases As New Controls.StackPanel
-    Private spPurchasesChild As New Controls.StackPanel
-    Private gridPurchasesFilter2 As New Controls.Grid
-    Private cboPurchasesTimeFrame As New Controls.ComboBox
+    Private svPurchases As New Windows.Controls.ScrollViewer
+    Private spPurchases As New Windows.Controls.StackPanel
+    Private spPurchasesChild As New Windows.Controls.StackPanel
+    Private gridPurchasesFilter2 As New Windows.Controls.Grid
+    Private cboPurchasesTimeFrame As New Windows.Controls.ComboBox
     Private dpPurchasesFromDate As New DevExpress.Xpf.Editors.DateEdit
     Private dpPurchasesToDate As New DevExpress.Xpf.Editors.DateEdit
     Private tableAPPurchasesView As New DevExpress.Xpf.Grid.TableView
@@ -98,14 +98,14 @@ Partial Public Class ucDash_AccountsPayable
 
 #Region "Purchases Mix Child Elements"
 
-    Private svPurchasesMix As New Controls.ScrollViewer
-    Private spPurchasesMix As New Controls.StackPanel
-    Private spPurchasesMixChild As New Controls.StackPanel
-    Private gridPurchasesMixFilter2 As New Controls.Grid
-    Private cboPurchasesMixTimeFrame As New Controls.ComboBox
+    Private svPurchasesMix As New Windows.Controls.ScrollViewer
+    Private spPurchasesMix As New Windows.Controls.StackPanel
+    Private spPurchasesMixChild As New Windows.Controls.StackPanel
+    Private gridPurchasesMixFilter2 As New Windows.Controls.Grid
+    Private cboPurchasesMixTimeFrame As New Windows.Controls.ComboBox
     Private dpPurchasesMixFromDate As New DevExpress.Xpf.Editors.DateEdit
     Private dpPurchasesMixToDate As New DevExpress.Xpf.Editors.DateEdit
-    Private cboPurchasesMixItemCategory As New Controls.ComboBox
+    Private cboPurchasesMixItemCategory As New Windows.Controls.ComboBox
     Private purchaseMixChart As New DevExpress.Xpf.Charts.ChartControl
 
     Private dtPurchasesMix As New DataTable
@@ -115,9 +115,9 @@ Partial Public Class ucDash_AccountsPayable
 
 #Region "Purchase Comparison Child Elements"
 
-    Private svPurchaseComparison As Controls.ScrollViewer = New Controls.ScrollViewer
-    Private spPurchaseComparison As Controls.StackPanel = New Controls.StackPanel
-    Private gridPurchaseComparisonFilter As Controls.Grid = New Controls.Grid
+    Private svPurchaseComparison As Windows.Controls.ScrollViewer = New Windows.Controls.ScrollViewer
+    Private spPurchaseComparison As Windows.Controls.StackPanel = New Windows.Controls.StackPanel
+    Private gridPurchaseComparisonFilter As Windows.Controls.Grid = New Windows.Controls.Grid
     Private dpPurchaseComparisonFromDate As DevExpress.Xpf.Editors.DateEdit = New DevExpress.Xpf.Editors.DateEdit
     Private dpPurchaseComparisonToDate As DevExpress.Xpf.Editors.DateEdit = New DevExpress.Xpf.Editors.DateEdit
     Private dpVendorSinceFromDate As DevExpress.Xpf.Editors.DateEdit = New DevExpress.Xpf.Editors.DateEdit
@@ -130,16 +130,6 @@ Partial Public Class ucDash_AccountsPayable
 
 #Region "Named Elements"
 
-    Friend WithEvents ucDash_AccountsPayableControl As ucDash_AccountsPayable
-    Friend WithEvents tbVendorCategory As Controls.TextBlock
-    Friend WithEvents cboVendorCategory As Controls.ComboBox
-    Friend WithEvents tbVendors As Controls.TextBlock
-    Friend WithEvents cboVendors As DevExpress.Xpf.Grid.LookUp.LookUpEdit
-    Friend WithEvents btnRefreshAllWidgets As Controls.Button
-    Friend WithEvents expAddWidgets As Controls.Expander
-    Friend WithEvents lstBoxAddWidgets As DevExpress.Xpf.Editors.ListBoxEdit
-    Friend WithEvents btnSaveWidgets As Controls.Button
-    Friend WithEvents btnCancelWidgets As Controls.Button
 
 #End Region
 

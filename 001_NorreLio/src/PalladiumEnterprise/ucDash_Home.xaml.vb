@@ -141,12 +141,6 @@ Partial Public Class ucDash_Home
     Private gcUserPerformance As New DevExpress.Xpf.Grid.GridControl
     Private dtUserPerformances As New DataTable
 
-    Friend WithEvents ucDash_HomeControl As ucDash_Home
-    Friend WithEvents btnRefreshAllWidgets As System.Windows.Controls.Button
-    Friend WithEvents expAddWidgets As System.Windows.Controls.Expander
-    Friend WithEvents lstBoxAddWidgets As DevExpress.Xpf.Editors.ListBoxEdit
-    Friend WithEvents btnSaveWidgets As System.Windows.Controls.Button
-    Friend WithEvents btnCancelWidgets As System.Windows.Controls.Button
 
 
     Public Sub New()

@@ -28,7 +28,6 @@ Partial Public Class ucDash_Home
     ''' <summary>
     ''' The group boxes are registered by name in this control's name scope.
     ''' </summary>
-    Friend WithEvents flcDashboard As DevExpress.Xpf.LayoutControl.FlowLayoutControl
 
     'Receivables Balances
     Private gbReceivablesBalances As DevExpress.Xpf.LayoutControl.GroupBox

@@ -8,12 +8,13 @@ Imports System.Windows.Controls.Primitives
 Imports System.Security.AccessControl
 Imports DevExpress.Data
 Imports C1.C1Excel
+Imports System.Windows
+Imports System.Windows.Controls
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucDash_Inventory
     Inherits System.Windows.Controls.UserControl
 
-    Friend WithEvents flcDashboard As DevExpress.Xpf.LayoutControl.FlowLayoutControl
 
 #Region "Inventory - On Hand Stock Value By Warehouse"
     'Flow layout Auto resize melaebarkan group container

@@ -198,6 +198,5 @@ Partial Public Class ucDash_Inventory
         End If
     End Sub
 
-    Friend WithEvents ucDash_InventoryControl As ucDash_Inventory
 End Class
 End Namespace

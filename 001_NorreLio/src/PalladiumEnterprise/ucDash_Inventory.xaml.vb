@@ -19,11 +19,6 @@ Namespace NorreLio.PalladiumEnterprise
 	Partial Public Class ucDash_Inventory
 		Inherits System.Windows.Controls.UserControl
 
-		Friend WithEvents btnRefreshAllWidgets As System.Windows.Controls.Button
-		Friend WithEvents expAddWidgets As System.Windows.Controls.Expander
-		Friend WithEvents lstBoxAddWidgets As DevExpress.Xpf.Editors.ListBoxEdit
-		Friend WithEvents btnSaveWidgets As System.Windows.Controls.Button
-		Friend WithEvents btnCancelWidgets As System.Windows.Controls.Button
 
 		Private intChartIndex As Integer = 0
 		Private flowLayoutWidth As Decimal

@@ -48,7 +48,7 @@ Partial Public Class ucDepreciationMethods
       Dim lstExtMethods As New List(Of DepreciationMethodExt)
       For Each item As DepreciationMethod In lstMethods
         Dim itemExt As New DepreciationMethodExt
-        itemExt = CopyBasePropertiesToDerivedClass(item, itemExt)
+        itemExt = General.CopyBasePropertiesToDerivedClass(item, itemExt)
         lstExtMethods.Add(itemExt)
       Next
 
@@ -134,6 +134,76 @@ Partial Public Class ucDepreciationMethods
       ErrorDialog.Show(ex, parentForm, False)
       GoTo 100
     End Try
+  End Sub
+
+  ''' <summary>
+  ''' Opens the selected method in the method dialog and saves it as New does. Year rows are
+  ''' saved when the dialog supplies them; the stored ones stay otherwise.
+  ''' </summary>
+  Private Sub mnuEdit_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles mnuEdit.Click
+    If dgItems.SelectedItems.Count = 0 Then Return
+
+    Dim frmEdit As New frmDepreciationMethod
+    Try
+      Dim selected As DepreciationMethod = dataLayer.DepreciationMethods_Select(TryCast(dgItems.SelectedItem, DepreciationMethod).strCode)
+      With frmEdit.ucDepreciationMethod
+        .txtCode.Text = selected.strCode
+        .txtDescription.Text = selected.strDescription
+        Select Case selected.intCalculationMethod
+          Case eDepreciationMethodMethods.Straight_line_EV_over_x_percent : .optCalcStraightLine.IsChecked = True
+          Case eDepreciationMethodMethods.Equal_Allowance__RV_minus_EV__over_x_years__but_x_years_can_vary : .optCalcEqualAllowance.IsChecked = True
+          Case eDepreciationMethodMethods.Reducing_balance : .optCalcReducingBalance.IsChecked = True
+          Case eDepreciationMethodMethods.Immediate_write_off : .optCalcImmediateWriteOff.IsChecked = True
+          Case eDepreciationMethodMethods.Equal_Allowance__RV_minus_EV__over_x_years__with_initial_allowance_percentage : .optCalcPlantMachine.IsChecked = True
+          Case eDepreciationMethodMethods.Annual_depreciation : .optCalcDepreciation.IsChecked = True
+        End Select
+        .nudPercentage.Value = selected.decPercentage
+        .nudNumYears.Value = selected.intYears
+        .nudIniPercentage.Value = selected.decIniPercentage
+        .chkInactive.IsChecked = selected.bitInactive
+      End With
+    Catch ex As Exception
+      ErrorDialog.Show(ex, parentForm, False)
+      Return
+    End Try
+
+    Do
+      Try
+        If frmEdit.ShowDialog <> System.Windows.Forms.DialogResult.OK Then Exit Do
+
+        Dim method As New DepreciationMethod
+        method.strCode = frmEdit.ucDepreciationMethod.txtCode.Text
+        method.strDescription = frmEdit.ucDepreciationMethod.txtDescription.Text
+        If frmEdit.ucDepreciationMethod.optCalcStraightLine.IsChecked Then
+          method.intCalculationMethod = eDepreciationMethodMethods.Straight_line_EV_over_x_percent
+        ElseIf frmEdit.ucDepreciationMethod.optCalcEqualAllowance.IsChecked Then
+          method.intCalculationMethod = eDepreciationMethodMethods.Equal_Allowance__RV_minus_EV__over_x_years__but_x_years_can_vary
+        ElseIf frmEdit.ucDepreciationMethod.optCalcReducingBalance.IsChecked Then
+          method.intCalculationMethod = eDepreciationMethodMethods.Reducing_balance
+        ElseIf frmEdit.ucDepreciationMethod.optCalcImmediateWriteOff.IsChecked Then
+          method.intCalculationMethod = eDepreciationMethodMethods.Immediate_write_off
+        ElseIf frmEdit.ucDepreciationMethod.optCalcPlantMachine.IsChecked Then
+          method.intCalculationMethod = eDepreciationMethodMethods.Equal_Allowance__RV_minus_EV__over_x_years__with_initial_allowance_percentage
+        ElseIf frmEdit.ucDepreciationMethod.optCalcDepreciation.IsChecked Then
+          method.intCalculationMethod = eDepreciationMethodMethods.Annual_depreciation
+        End If
+        method.decPercentage = frmEdit.ucDepreciationMethod.nudPercentage.Value
+        method.intYears = CInt(frmEdit.ucDepreciationMethod.nudNumYears.Value)
+        method.decIniPercentage = frmEdit.ucDepreciationMethod.nudIniPercentage.Value
+        method.bitInactive = frmEdit.ucDepreciationMethod.chkInactive.IsChecked
+        dataLayer.DepreciationMethods_Save(method)
+
+        For Each item As DepreciationMethodYear In frmEdit.ucDepreciationMethod.depreciationYearPercentages
+          dataLayer.DepreciationMethodYears_Save(item)
+        Next
+
+        mSystemVariables.MainForm.RefreshAllForms()
+        RefreshForm()
+        Exit Do
+      Catch ex As Exception
+        ErrorDialog.Show(ex, parentForm, False)
+      End Try
+    Loop
   End Sub
 
   Private Sub mnuDelete_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles mnuDelete.Click

@@ -59,6 +59,38 @@ Partial Public Class ucDisposalMethods
     ''' <summary>
     ''' No confirmation is asked here; the Delete-key handler confirms before calling this.
     ''' </summary>
+    ''' <summary>
+    ''' Opens the selected disposal method in the dialog and saves the changes, reopening the
+    ''' dialog after a failed save as New does.
+    ''' </summary>
+    Private Sub mnuEdit_Click(sender As Object, e As RoutedEventArgs) Handles mnuEdit.Click
+        If dgItems.SelectedItems.Count = 0 Then Exit Sub
+        Dim frmEdit As New frmDisposalMethod
+        Try
+            Dim selected = dal.DisposalMethods_Select((TryCast(dgItems.SelectedItem, DAL.DisposalMethod)).strCode)
+            frmEdit.ucDisposalMethod.txtCode.Text = selected.strCode
+            frmEdit.ucDisposalMethod.txtDescription.Text = selected.strDescription
+            frmEdit.ucDisposalMethod.chkInactive.IsChecked = selected.bitInactive
+        Catch ex As Exception
+            ErrorDialog.Show(ex, parentForm, False)
+            Exit Sub
+        End Try
+        Do
+            Try
+                If frmEdit.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Do
+                Dim item As New DAL.DisposalMethod
+                item.strCode = frmEdit.ucDisposalMethod.txtCode.Text
+                item.strDescription = frmEdit.ucDisposalMethod.txtDescription.Text
+                item.bitInactive = frmEdit.ucDisposalMethod.chkInactive.IsChecked
+                dal.DisposalMethods_Save(item)
+                MainForm.RefreshAllForms()
+                RefreshForm()
+                Exit Do
+            Catch ex As Exception
+                ErrorDialog.Show(ex, parentForm, False)
+            End Try
+        Loop
+    End Sub
     Private Sub mnuDelete_Click(sender As Object, e As RoutedEventArgs) Handles mnuDelete.Click
         If dgItems.SelectedItems.Count = 0 Then Exit Sub
         Try

@@ -297,7 +297,7 @@ Public Class ucFingerprintNavigator
                 Fingerprint_file = "Fingerprintx86.exe"
             End If
             Dim FPM As String = appPath & "\" & Fingerprint_folder & Fingerprint_file
-            Dim FPMContact As New Diagnostics.Process()
+            Dim FPMContact As New System.Diagnostics.Process()
             FPMContact.StartInfo.FileName = FPM
             FPMContact.Start()
             ' This loop spins on the UI thread, so the panel does not respond until the tool

@@ -283,8 +283,8 @@ Partial Public Class ucGLAccountSegmentation
             ' The code and description come from the selected row in the segment code grid. If
             ' that row is not a GLSegmentSetup, TryCast gives Nothing, the property access throws,
             ' and the handler below shows the error.
-            Dim segmentCode = TryCast(frmAccountsUpdateWithNewSegment.ucGLAccountsUpdateWithNewSegment.dgSegmentCodes.CurrentItem, Palladium.DAL.GLSegmentSetup).strCode
-            Dim segmentDescription = TryCast(frmAccountsUpdateWithNewSegment.ucGLAccountsUpdateWithNewSegment.dgSegmentCodes.CurrentItem, Palladium.DAL.GLSegmentSetup).strDescription
+            Dim segmentCode = TryCast(frmAccountsUpdateWithNewSegment.ucGLAccountsUpdateWithNewSegment.dgSegmentCodes.CurrentItem, Global.Palladium.DAL.GLSegmentSetup).strCode
+            Dim segmentDescription = TryCast(frmAccountsUpdateWithNewSegment.ucGLAccountsUpdateWithNewSegment.dgSegmentCodes.CurrentItem, Global.Palladium.DAL.GLSegmentSetup).strDescription
 
             '== First drop all the constraints which refer to Account Numbers
             dal.AccountNumberRelatedConstraint_Drop()

@@ -8,96 +8,20 @@ Partial Public Class ucGLAccountSegmentation
 
     Private Const saveSegmentFirstMessage As String = "This segment is not saved. First save this segment."
 
-    Friend WithEvents grpbxSegmentation As System.Windows.Controls.GroupBox
 
-    Friend WithEvents chkSegment1 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment1 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment1 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat1 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength1 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength1 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups1 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment2 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment2 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment2 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat2 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength2 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength2 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups2 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment3 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment3 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment3 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat3 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength3 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength3 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups3 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment4 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment4 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment4 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat4 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength4 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength4 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups4 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment5 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment5 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment5 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat5 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength5 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength5 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups5 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment6 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment6 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment6 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat6 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength6 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength6 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups6 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment7 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment7 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment7 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat7 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength7 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength7 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups7 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment8 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment8 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment8 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat8 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength8 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength8 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups8 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment9 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment9 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment9 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat9 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength9 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength9 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups9 As System.Windows.Controls.Button
 
-    Friend WithEvents chkSegment10 As System.Windows.Controls.CheckBox
-    Friend WithEvents lblSegment10 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtSegment10 As System.Windows.Controls.TextBox
-    Friend WithEvents lblFormat10 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblLength10 As System.Windows.Controls.TextBlock
-    Friend WithEvents nudLength10 As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents btnGLAccountSetups10 As System.Windows.Controls.Button
 
     ''' <summary>
     ''' Holds the mask string; Validation enables OK only while it is non-empty.
     ''' </summary>
-    Friend WithEvents txtSegmentString As System.Windows.Controls.TextBox
-    Friend WithEvents lblSegmentStringCount As System.Windows.Controls.TextBlock
-    Friend WithEvents lblSegmentStringMessage As System.Windows.Controls.TextBlock
-    Friend WithEvents btnOk As System.Windows.Controls.Button
-    Friend WithEvents btnCancel As System.Windows.Controls.Button
 
 #Region "Private Methods"
 

@@ -44,6 +44,21 @@ Partial Public Class ucInvDimensions
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens an empty dimension profile; after a save the open lists are refreshed as after an edit.
+    ''' </summary>
+    Private Sub mnuNew_Click(sender As Object, e As RoutedEventArgs)
+        Dim f As New frmInvDimension
+        Try
+            If f.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                MainForm.RefreshAllForms()
+                If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm()
+            End If
+        Catch ex As Exception
+            ErrorDialog.Show(ex, parentForm, False)
+        End Try
+    End Sub
+
     Private Sub mnuEdit_Click(sender As Object, e As RoutedEventArgs) Handles mnuEdit.Click
         Dim f As New frmInvDimension
         ' An exception reopens the same dialog. A normal return, OK or not, leaves the loop.

@@ -310,7 +310,7 @@ Public Class ucMassSegmentedAccountNoBuilder
         End If
     End Sub
 
-    Private Sub cboSegment_SelectionChanged(sender As Object, e As Controls.SelectionChangedEventArgs)
+    Private Sub cboSegment_SelectionChanged(sender As Object, e As Windows.Controls.SelectionChangedEventArgs)
     End Sub
 
     Private Sub dgItems_CurrentItemChanged(sender As Object, e As DevExpress.Xpf.Grid.CurrentItemChangedEventArgs)
@@ -320,7 +320,7 @@ Public Class ucMassSegmentedAccountNoBuilder
 
     End Sub
 
-    Private Sub txtAccountDescription_TextChanged(sender As Object, e As Controls.TextChangedEventArgs)
+    Private Sub txtAccountDescription_TextChanged(sender As Object, e As Windows.Controls.TextChangedEventArgs)
 
     End Sub
 End Class

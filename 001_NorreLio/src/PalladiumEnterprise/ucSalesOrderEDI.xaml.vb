@@ -76,6 +76,24 @@ Partial Public Class ucSalesOrderEDI
         e.CanExecute = True
     End Sub
 
+    ''' <summary>
+    ''' Adds the customer picked in the customer picker to the EDI's customer list; a customer
+    ''' already in the list is not added twice.
+    ''' </summary>
+    Private Sub Add_Executed(ByVal sender As System.Object, ByVal e As System.Windows.Input.ExecutedRoutedEventArgs)
+        Try
+            Dim frmPicker As New frmCustomerPickerNew()
+            If frmPicker.ShowDialog(parentForm) = System.Windows.Forms.DialogResult.OK Then
+                If Not strChildren.Contains(frmPicker.strCustNumberPicked) Then
+                    strChildren.Add(frmPicker.strCustNumberPicked)
+                End If
+                RefreshChildren()
+            End If
+        Catch ex As Exception
+            ErrorDialog.Show(ex, frmSalesOrderEDIs, False)
+        End Try
+    End Sub
+
     Private Sub Remove_Executed(ByVal sender As System.Object, ByVal e As System.Windows.Input.ExecutedRoutedEventArgs)
 
         Try
@@ -487,6 +505,19 @@ Partial Public Class ucSalesOrderEDI
         Next
         RefreshFiles()
 
+    End Sub
+
+    ''' <summary>
+    ''' Reads a downloaded order or a generated UTRANS file into oFileList as an open file of the
+    ''' given direction. An empty path (a download that failed) adds nothing.
+    ''' </summary>
+    Public Sub AddFile(ByVal PathAndName As String, ByVal FileType As mEntEnums.PL_FileType)
+        If String.IsNullOrEmpty(PathAndName) Then Exit Sub
+        Dim fi As New FileInfo(PathAndName)
+        oFileList.Add(New clFile With {.strVendName = txtCode.Text, .strFileName = fi.Name, .dteModified = fi.LastWriteTime,
+                                       .strType = fi.Extension.Replace(".", "").ToUpper(), .intSize = CInt(fi.Length),
+                                       .strUserName = mSystemVariables.PL_oCurrentUser.UserName, .bitEnc = False, .imgFile = File.ReadAllBytes(PathAndName),
+                                       .intFileType = FileType, .intStatus = mEntEnums.PL_FileStatus.Open})
     End Sub
 
     Public Sub RefreshFiles()

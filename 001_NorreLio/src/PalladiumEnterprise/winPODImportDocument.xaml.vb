@@ -5,12 +5,12 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class winPODImportDocument
 
     Private parentForm As System.Windows.Forms.Form
-    Private dal As Palladium.DAL.DAL
+    Private dal As Global.Palladium.DAL.DAL
     ''' <summary>
     ''' Grid rows, created in Window_Loaded. Once bound as ItemsSource, the grid's list and this
     ''' field are the same object.
     ''' </summary>
-    Private listInvoiceDocuments As List(Of Palladium.DAL.Document)
+    Private listInvoiceDocuments As List(Of Global.Palladium.DAL.Document)
     Public aReport As arPODManagement
     Public myDataSet As New dsPODManagement
     Public strReportName As String
@@ -20,7 +20,7 @@ Partial Public Class winPODImportDocument
     ''' Update.
     ''' </summary>
     Private intCountExistingPODs As Integer = 0
-    Private listInvoiceDoc1 As New List(Of Palladium.DAL.Document)
+    Private listInvoiceDoc1 As New List(Of Global.Palladium.DAL.Document)
 
     Private Sub LoadImageFile()
         Dim i As Integer
@@ -34,7 +34,7 @@ Partial Public Class winPODImportDocument
             '---------------------
             ' If datagrid doesn't have any documents then exit from loading PODs button
             '----------------------------------------------
-            If CType(dgLoadPODs.ItemsSource, List(Of Palladium.DAL.Document)).Count > 0 Then
+            If CType(dgLoadPODs.ItemsSource, List(Of Global.Palladium.DAL.Document)).Count > 0 Then
                 '----------------------------------------------
                 Dim openFolderDialogBrowser As New System.Windows.Forms.FolderBrowserDialog
                 Dim selectedFolder As String
@@ -67,7 +67,7 @@ Partial Public Class winPODImportDocument
                         '----------------------------------------------
                         formProgress.proStatusBar.Maximum = FILES1.Count
                         formProgress.Show()
-                        Dim listExistingPODs As New List(Of Palladium.DAL.Document)
+                        Dim listExistingPODs As New List(Of Global.Palladium.DAL.Document)
                         Dim strFileName As String = ""
                         For Each sFile In FILES1
                             For Each inv In listInvoiceDocuments
@@ -99,12 +99,12 @@ Partial Public Class winPODImportDocument
 
                                         For Each listInv In listInvoiceDocuments.Where(Function(x) sFile.Name.Split(".")(0).ToLower.Contains(x.strDocumentNumber.ToLower) Or sFile.Name.LastIndexOf("-") > 2 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).Substring(0, sFile.Name.LastIndexOf("-")).ToLower))
                                             If IsNothing(listInv.listDocument) Then
-                                                listInv.listDocument = New List(Of Palladium.DAL.Document)
+                                                listInv.listDocument = New List(Of Global.Palladium.DAL.Document)
                                             End If
                                             Dim VarFile1 As Byte() = System.IO.File.ReadAllBytes(sFile.FullName)
 
                                             If listExistingPODs.Any(Function(c) listInv.listDocument.Contains(c)) = False Then
-                                                Dim newDocument As New Palladium.DAL.Document
+                                                Dim newDocument As New Global.Palladium.DAL.Document
                                                 newDocument.lngDocumentID = 0
                                                 newDocument.strDocumentNumber = listInv.strDocumentNumber
                                                 newDocument.strDescription = listInv.strDescription
@@ -153,10 +153,10 @@ Partial Public Class winPODImportDocument
                                         For Each listInv In listInvoiceDocuments.Where(Function(x) sFile.Name.Split(".")(0).ToLower.Contains(x.strDocumentNumber.ToLower) Or sFile.Name.LastIndexOf("-") > 2 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).Substring(0, sFile.Name.LastIndexOf("-")).ToLower))
                                             If IsNothing(listInv.listDocument) Or listInv.listDocument.Any(Function(d) d.strFileName.ToLower = sFile.FullName.ToLower) = False Then
                                                 If IsNothing(listInv.listDocument) Then
-                                                    listInv.listDocument = New List(Of Palladium.DAL.Document)
+                                                    listInv.listDocument = New List(Of Global.Palladium.DAL.Document)
                                                 End If
                                                 Dim VarFile1 As Byte() = System.IO.File.ReadAllBytes(sFile.FullName)
-                                                Dim newDocument As New Palladium.DAL.Document
+                                                Dim newDocument As New Global.Palladium.DAL.Document
                                                 newDocument.lngDocumentID = 0
                                                 newDocument.strDocumentNumber = listInv.strDocumentNumber
                                                 newDocument.strDescription = listInv.strDescription
@@ -201,10 +201,10 @@ Partial Public Class winPODImportDocument
 
                                     For Each listInv In listInvoiceDocuments.Where(Function(x) sFile.Name.Split(".")(0).ToLower.Contains(x.strDocumentNumber.ToLower) Or sFile.Name.LastIndexOf("-") > 2 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).Substring(0, sFile.Name.LastIndexOf("-")).ToLower))
                                         If IsNothing(listInv.listDocument) Then
-                                            listInv.listDocument = New List(Of Palladium.DAL.Document)
+                                            listInv.listDocument = New List(Of Global.Palladium.DAL.Document)
                                         End If
                                         Dim VarFile1 As Byte() = System.IO.File.ReadAllBytes(sFile.FullName)
-                                        Dim newDocument As New Palladium.DAL.Document
+                                        Dim newDocument As New Global.Palladium.DAL.Document
                                         newDocument.lngDocumentID = 0
                                         newDocument.strDocumentNumber = listInv.strDocumentNumber
                                         newDocument.strDescription = listInv.strDescription
@@ -270,7 +270,7 @@ Partial Public Class winPODImportDocument
             '---------------------
             ' If datagrid doesn't have any documents then exit from loading PODs button
             '----------------------------------------------
-            If CType(dgLoadPODs.ItemsSource, List(Of Palladium.DAL.Document)).Count > 0 Then
+            If CType(dgLoadPODs.ItemsSource, List(Of Global.Palladium.DAL.Document)).Count > 0 Then
                 '----------------------------------------------
                 Dim openFolderDialogBrowser As New System.Windows.Forms.FolderBrowserDialog
                 Dim selectedFolder As String
@@ -305,7 +305,7 @@ Partial Public Class winPODImportDocument
                         '----------------------------------------------
                         formProgress.proStatusBar.Maximum = FILES1.Count
                         formProgress.Show()
-                        Dim listExistingPODs As New List(Of Palladium.DAL.Document)
+                        Dim listExistingPODs As New List(Of Global.Palladium.DAL.Document)
                         Dim strFileName As String = ""
 
                         For Each sFile In FILES1
@@ -370,7 +370,7 @@ Partial Public Class winPODImportDocument
                                     ' visits the same rows that were counted above.
                                     For Each listInv In listInvoiceDocuments.Where(Function(x) sFile.Name.Split(".")(0).ToLower.Contains(x.strDocumentNumber.ToLower) And x.strDocumentNumber <> "" Or (sFile.Name.LastIndexOf("-") > 2 And sFile.Name.LastIndexOf("-") > 5 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).Substring(0, sFile.Name.LastIndexOf("-")).ToLower) Or sFile.Name.LastIndexOf("-") <= 5 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).ToLower)) And x.strDeliveryAdvice <> "")
                                         If IsNothing(listInv.listDocument) Then
-                                            listInv.listDocument = New List(Of Palladium.DAL.Document)
+                                            listInv.listDocument = New List(Of Global.Palladium.DAL.Document)
                                         End If
                                         Dim VarFile1 As Byte() = System.IO.File.ReadAllBytes(sFile.FullName)
                                         ' Split(".")(0) keeps the text before the first dot, so
@@ -381,7 +381,7 @@ Partial Public Class winPODImportDocument
                                         ' file either refreshes a same-named document on the row
                                         ' or is inserted beside it.
                                         If listExistingPODs.Any(Function(c) listInv.listDocument.Contains(c)) = False Then
-                                            Dim newDocument As New Palladium.DAL.Document
+                                            Dim newDocument As New Global.Palladium.DAL.Document
                                             newDocument.lngDocumentID = 0
                                             ' For delivery-advice rows the number comes from the
                                             ' file name when its prefix before a last dash past
@@ -450,7 +450,7 @@ Partial Public Class winPODImportDocument
                                                 Next
                                             Else
                                                 '--Insert New Document
-                                                Dim newDocument As New Palladium.DAL.Document
+                                                Dim newDocument As New Global.Palladium.DAL.Document
                                                 newDocument.lngDocumentID = 0
                                                 If listInv.strDeliveryAdvice <> "" Then
                                                     If strdoc.LastIndexOf("-") > 5 And listInv.strDeliveryAdvice.Contains(strdoc.Substring(0, strdoc.LastIndexOf("-"))) Then
@@ -514,10 +514,10 @@ Partial Public Class winPODImportDocument
 
                                     For Each listInv In listInvoiceDocuments.Where(Function(x) sFile.Name.Split(".")(0).ToLower.Contains(x.strDocumentNumber.ToLower) And x.strDocumentNumber <> "" Or (sFile.Name.LastIndexOf("-") > 5 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).Substring(0, sFile.Name.LastIndexOf("-")).ToLower) Or sFile.Name.LastIndexOf("-") <= 5 And x.strDeliveryAdvice.ToLower.Contains(sFile.Name.Split(".")(0).ToLower)) And x.strDeliveryAdvice <> "")
                                         If IsNothing(listInv.listDocument) Then
-                                            listInv.listDocument = New List(Of Palladium.DAL.Document)
+                                            listInv.listDocument = New List(Of Global.Palladium.DAL.Document)
                                         End If
                                         Dim VarFile1 As Byte() = System.IO.File.ReadAllBytes(sFile.FullName)
-                                        Dim newDocument As New Palladium.DAL.Document
+                                        Dim newDocument As New Global.Palladium.DAL.Document
                                         newDocument.lngDocumentID = 0
                                         If listInv.strDeliveryAdvice <> "" Then
                                             ' The number is the base name up to its last dash when
@@ -603,7 +603,7 @@ Partial Public Class winPODImportDocument
     ''' Flattens every document into a DataTable for InvoiceDoc_Save. Rows are filled by position,
     ''' so the column order here is part of the contract.
     ''' </summary>
-    Private Function GetInvImgTable(ByVal listInvPOD As List(Of Palladium.DAL.Document)) As System.Data.DataTable
+    Private Function GetInvImgTable(ByVal listInvPOD As List(Of Global.Palladium.DAL.Document)) As System.Data.DataTable
         Try
             ' Declared Object, so the Columns, NewRow and Rows calls below are bound late.
             Dim invImgdt As Object = New System.Data.DataTable
@@ -726,9 +726,9 @@ Partial Public Class winPODImportDocument
     Private Sub Window_Loaded(sender As Object, e As System.Windows.RoutedEventArgs)
         tslCoName.Text = Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
         '----------------------------------------------
-        dal = New Palladium.DAL.DAL(Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+        dal = New Global.Palladium.DAL.DAL(Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
         '----------------------------------------------
-        listInvoiceDocuments = New List(Of Palladium.DAL.Document)
+        listInvoiceDocuments = New List(Of Global.Palladium.DAL.Document)
         '----------------------------------------------
         dtpStartDate.MaxValue = Palladium.Common.Settings.mSysVariables.dteMaximumAllowed
         dtpFinishDate.MaxValue = Palladium.Common.Settings.mSysVariables.dteMaximumAllowed
@@ -746,14 +746,14 @@ Partial Public Class winPODImportDocument
     Private Sub btnLoadCurrentPODs_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles btnLoadCurrentPODs.Click
         intCountExistingPODs = 0
         Dim fProgress As New frmProgressDialog
-        Dim invList As New List(Of Palladium.DAL.InvoiceDoc)
+        Dim invList As New List(Of Global.Palladium.DAL.InvoiceDoc)
         Try
             ' After a first load, ItemsSource is listInvoiceDocuments itself, so Clear empties the
             ' field list that is refilled below. Without it each load would append to the previous
             ' rows. Clearing comes before the date check, so a missing date still leaves the list
             ' empty.
             If IsNothing(dgLoadPODs.ItemsSource) = False Then
-                CType(dgLoadPODs.ItemsSource, List(Of Palladium.DAL.Document)).Clear()
+                CType(dgLoadPODs.ItemsSource, List(Of Global.Palladium.DAL.Document)).Clear()
             End If
             fProgress.proStatusBar.Value = 0
             fProgress.Show()
@@ -771,9 +771,9 @@ Partial Public Class winPODImportDocument
 
             fProgress.proStatusBar.Maximum = invList.Count
             fProgress.lblStatus.Text = "Loading POD Documents..."
-            listInvoiceDoc1 = New List(Of Palladium.DAL.Document)
+            listInvoiceDoc1 = New List(Of Global.Palladium.DAL.Document)
             For Each inv In invList
-                Dim newDocument As New Palladium.DAL.Document
+                Dim newDocument As New Global.Palladium.DAL.Document
                 newDocument.strDocumentNumber = inv.strInvDocID '---Invoice ID
                 Dim findFilePath As New List(Of String)
                 Dim filesAll As New List(Of String)
@@ -789,15 +789,15 @@ Partial Public Class winPODImportDocument
                 End If
                 newDocument.strType = "POD"
 
-                Dim listDoc As New List(Of Palladium.DAL.Document)
+                Dim listDoc As New List(Of Global.Palladium.DAL.Document)
 
                 ' The search uses the number and the strType "POD" set above.
-                Dim listExistingDocuments As List(Of Palladium.DAL.Document) = dal.Documents_Search(newDocument)
+                Dim listExistingDocuments As List(Of Global.Palladium.DAL.Document) = dal.Documents_Search(newDocument)
                 If listExistingDocuments.Count > 0 Then
                     For Each docPOD In listExistingDocuments
                         ' Each stored document is copied field by field. The row holds the copies,
                         ' which are also collected in listInvoiceDoc1.
-                        Dim newDocumentPODx As New Palladium.DAL.Document
+                        Dim newDocumentPODx As New Global.Palladium.DAL.Document
                         newDocumentPODx.lngDocumentID = docPOD.lngDocumentID
                         newDocumentPODx.strDocumentNumber = docPOD.strDocumentNumber
                         newDocumentPODx.strDescription = docPOD.strDescription
@@ -820,7 +820,7 @@ Partial Public Class winPODImportDocument
                     If inv.strDeliveryAdvice.Trim <> "" Then
                         blnWithDeliveryAdvice = False
                     End If
-                    listInvoiceDocuments.Add(New Palladium.DAL.Document(inv.strInvDocID, inv.strCustName, listDoc, listExistingDocuments.Count,
+                    listInvoiceDocuments.Add(New Global.Palladium.DAL.Document(inv.strInvDocID, inv.strCustName, listDoc, listExistingDocuments.Count,
                                                                 inv.strCustDesc, inv.dteJournalDate, inv.strDeliveryAdvice, blnWithDeliveryAdvice))
                 Else
 
@@ -833,7 +833,7 @@ Partial Public Class winPODImportDocument
                     ElseIf inv.strDeliveryAdvice.Trim <> "" And inv.strDeliveryAdvice.Trim.Contains(vbLf) = False Then
                         blnWithDeliveryAdvice = True
                     End If
-                    listInvoiceDocuments.Add(New Palladium.DAL.Document(inv.strInvDocID, inv.strCustName, New List(Of Palladium.DAL.Document), 0, inv.strCustDesc, inv.dteJournalDate, inv.strDeliveryAdvice, blnWithDeliveryAdvice))
+                    listInvoiceDocuments.Add(New Global.Palladium.DAL.Document(inv.strInvDocID, inv.strCustName, New List(Of Global.Palladium.DAL.Document), 0, inv.strCustDesc, inv.dteJournalDate, inv.strDeliveryAdvice, blnWithDeliveryAdvice))
                 End If
 
                 fProgress.proStatusBar.Value += 1
@@ -877,11 +877,11 @@ Partial Public Class winPODImportDocument
                     Exit Sub
                 End If
                 '---------------------------------------------------------------------------------------------------------------
-                If CType(dgLoadPODs.ItemsSource, List(Of Palladium.DAL.Document)).Count > 0 Then
+                If CType(dgLoadPODs.ItemsSource, List(Of Global.Palladium.DAL.Document)).Count > 0 Then
                     ' Rows are selected by documentCount. The add, import and view handlers keep
                     ' it equal to listDocument.Count.
-                    Dim listDocumentType As List(Of Palladium.DAL.Document) = CType(dgLoadPODs.ItemsSource, List(Of Palladium.DAL.Document)).Where(Function(c) c.documentCount > 0).ToList
-                    Dim listImportDoc As New List(Of Palladium.DAL.Document)
+                    Dim listDocumentType As List(Of Global.Palladium.DAL.Document) = CType(dgLoadPODs.ItemsSource, List(Of Global.Palladium.DAL.Document)).Where(Function(c) c.documentCount > 0).ToList
+                    Dim listImportDoc As New List(Of Global.Palladium.DAL.Document)
                     fProgress.proStatusBar.Maximum = listDocumentType.Count
                     fProgress.Show()
                     For Each inv In listDocumentType
@@ -963,11 +963,11 @@ Partial Public Class winPODImportDocument
 
             If blnDialogResult.Value = True Then
                 Dim intCount As Integer = openfileDlg.FileNames.Count
-                Dim listOfDuplicate As New List(Of Palladium.DAL.Document)
+                Dim listOfDuplicate As New List(Of Global.Palladium.DAL.Document)
                 Dim strDuplicateFileName As String = ""
                 ' Rows are found from the grid's SelectedItem, and rows with an empty number are
                 ' excluded in this pass.
-                For Each doc In listInvoiceDocuments.Where(Function(a) a.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDocumentNumber And a.strDocumentNumber <> "")
+                For Each doc In listInvoiceDocuments.Where(Function(a) a.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDocumentNumber And a.strDocumentNumber <> "")
                     For incr As Integer = 0 To intCount - 1
                         If IsNothing(doc) = False Then
                             If IsNothing(doc.listDocument) = False Then
@@ -998,10 +998,10 @@ Partial Public Class winPODImportDocument
                 If Len(strDuplicateFileName) > 0 Then strDuplicateFileName = strDuplicateFileName.Substring(0, strDuplicateFileName.Length - 2)
                 If listOfDuplicate.Count > 0 Then
 
-                    For Each doc In listInvoiceDocuments.Where(Function(a) a.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDocumentNumber And a.strDocumentNumber <> "")
+                    For Each doc In listInvoiceDocuments.Where(Function(a) a.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDocumentNumber And a.strDocumentNumber <> "")
                         For i As Integer = 0 To intCount - 1
                             If IsNothing(doc.listDocument) Then
-                                doc.listDocument = New List(Of Palladium.DAL.Document)
+                                doc.listDocument = New List(Of Global.Palladium.DAL.Document)
                             End If
                             Dim VarFile As Byte() = System.IO.File.ReadAllBytes(openfileDlg.FileNames(i))
 
@@ -1009,20 +1009,20 @@ Partial Public Class winPODImportDocument
                             ' refreshes that document when its bytes differ; any other file is
                             ' added as new.
                             If listOfDuplicate.Any(Function(c) System.IO.Path.GetFileName(c.strFileName).ToLower = System.IO.Path.GetFileName(openfileDlg.FileNames(i)).ToLower) = False Then
-                                Dim newDocument As New Palladium.DAL.Document
+                                Dim newDocument As New Global.Palladium.DAL.Document
                                 newDocument.lngDocumentID = 0
                                 ' A single delivery advice, with no line feed, sets the number to
                                 ' its text before the last "(", which must be present. Several
                                 ' lines fall back to the row's number.
-                                If CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice.ToString.Trim <> "" And CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice.Trim.Contains(vbLf) = False Then
-                                    Dim strDoc As String = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice.Substring(0, CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice.LastIndexOf("("))
+                                If CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice.ToString.Trim <> "" And CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice.Trim.Contains(vbLf) = False Then
+                                    Dim strDoc As String = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice.Substring(0, CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice.LastIndexOf("("))
                                     newDocument.strDocumentNumber = strDoc
-                                    newDocument.strDeliveryAdvice = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice
+                                    newDocument.strDeliveryAdvice = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice
                                 Else
-                                    newDocument.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDocumentNumber
-                                    newDocument.strDeliveryAdvice = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice
+                                    newDocument.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDocumentNumber
+                                    newDocument.strDeliveryAdvice = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice
                                 End If
-                                newDocument.strDescription = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDescription
+                                newDocument.strDescription = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDescription
                                 newDocument.strFileName = openfileDlg.FileNames(i)
                                 newDocument.strExtension = System.IO.Path.GetExtension(openfileDlg.FileNames(i))
                                 newDocument.varFile = VarFile
@@ -1051,13 +1051,13 @@ Partial Public Class winPODImportDocument
                 Else
 
                     ' With no duplicates every chosen file is appended to each matching row.
-                    For Each doc In listInvoiceDocuments.Where(Function(a) a.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDocumentNumber)
+                    For Each doc In listInvoiceDocuments.Where(Function(a) a.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDocumentNumber)
                         For i As Integer = 0 To intCount - 1
                             If IsNothing(doc.listDocument) Then
-                                doc.listDocument = New List(Of Palladium.DAL.Document)
+                                doc.listDocument = New List(Of Global.Palladium.DAL.Document)
                             End If
                             Dim VarFile As Byte() = System.IO.File.ReadAllBytes(openfileDlg.FileNames(i))
-                            Dim newDocument As New Palladium.DAL.Document
+                            Dim newDocument As New Global.Palladium.DAL.Document
                             If doc.strDeliveryAdvice.ToString.Trim <> "" And doc.strDeliveryAdvice.Trim.Contains(vbLf) = False Then
                                 Dim strDoc As String = doc.strDeliveryAdvice.Substring(0, doc.strDeliveryAdvice.LastIndexOf("("))
                                 newDocument.strDocumentNumber = strDoc
@@ -1103,7 +1103,7 @@ Partial Public Class winPODImportDocument
             ' And binds tighter than Or. A row matches when its number is non-empty and equals the
             ' selected one. It also matches when its number is empty and its non-empty delivery
             ' advice equals the selected one.
-            For Each doc In listInvoiceDocuments.Where(Function(x) x.strDocumentNumber <> "" And x.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDocumentNumber Or x.strDeliveryAdvice <> "" And x.strDocumentNumber = "" And x.strDeliveryAdvice = CType(dgLoadPODs.SelectedItem, Palladium.DAL.Document).strDeliveryAdvice)
+            For Each doc In listInvoiceDocuments.Where(Function(x) x.strDocumentNumber <> "" And x.strDocumentNumber = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDocumentNumber Or x.strDeliveryAdvice <> "" And x.strDocumentNumber = "" And x.strDeliveryAdvice = CType(dgLoadPODs.SelectedItem, Global.Palladium.DAL.Document).strDeliveryAdvice)
                 Dim formPODImgViewer As New winPODViewer
                 formPODImgViewer.ListFilesDocument = doc.listDocument
                 formPODImgViewer.TransactionType = winPODViewer.eTransactionTypes.POD
@@ -1119,7 +1119,7 @@ Partial Public Class winPODImportDocument
                 If formPODImgViewer.ShowDialog = True Then
                     ' The list is rebuilt from the viewer's list, so documents removed in the
                     ' viewer drop out and are not sent by the next Update.
-                    doc.listDocument = New List(Of Palladium.DAL.Document)
+                    doc.listDocument = New List(Of Global.Palladium.DAL.Document)
                     Dim strSelectedDA As String = ""
                     If doc.strDeliveryAdvice <> "" Then
                         ' The delivery advice is rewritten as one NUMBER(count) line per distinct
@@ -1141,7 +1141,7 @@ Partial Public Class winPODImportDocument
 
                     End If
                     For Each selectedDoc In formPODImgViewer.ListFilesDocument
-                        Dim newDocument As New Palladium.DAL.Document
+                        Dim newDocument As New Global.Palladium.DAL.Document
                         ' strUserName and intAttachOn are not copied and take the new Document's
                         ' defaults.
                         newDocument.lngDocumentID = selectedDoc.lngDocumentID

@@ -12,7 +12,7 @@ Partial Public Class winPODViewer
     Inherits System.Windows.Window
 
     Private parentForm As System.Windows.Forms.Form
-    Private objListFilesDocument As List(Of Document)
+    Private objListFilesDocument As List(Of Global.Palladium.DAL.Document)
 
     Private _control As PODFileIcons
 
@@ -26,11 +26,11 @@ Partial Public Class winPODViewer
         End Set
     End Property
 
-    Public Property ListFilesDocument() As List(Of Document)
+    Public Property ListFilesDocument() As List(Of Global.Palladium.DAL.Document)
         Get
             Return objListFilesDocument
         End Get
-        Set(ByVal value As List(Of Document))
+        Set(ByVal value As List(Of Global.Palladium.DAL.Document))
             objListFilesDocument = value
         End Set
     End Property
@@ -138,7 +138,7 @@ Partial Public Class winPODViewer
         Me.ListFilesDocument.Clear()
         If _control.Children.Count > 0 Then
             For Each pod As PODFileIcon In _control.Children
-                Dim obj As New Document
+                Dim obj As New Global.Palladium.DAL.Document
                 obj.lngDocumentID = pod.DocumentFile.lngDocumentID
                 obj.strDocumentNumber = pod.DocumentFile.strDocumentNumber
                 obj.strDescription = pod.DocumentFile.strDescription
@@ -193,7 +193,7 @@ Environment.SpecialFolder.ApplicationData) & "\\Palladium\\" & Path.GetFileName(
                 Next
 
                 For i As Integer = 0 To intCountFiles - 1
-                    Dim Doc As New Document
+                    Dim Doc As New Global.Palladium.DAL.Document
                     If Not lstFileNames.Contains(Path.GetFileName(dlgFile.FileNames.ElementAt(i))) Then
                         Doc.lngDocumentID = 0
                         Doc.strFileName = dlgFile.FileNames.ElementAt(i)

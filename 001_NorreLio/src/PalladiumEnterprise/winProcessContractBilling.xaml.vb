@@ -1040,7 +1040,7 @@ Public Class winProcessContractBilling
                             If intContractPriceIncrease <> 0 Then
                                 If DateTime.Now >= dtpIncreaseStartDate Then
                                     'Force a recalculations afterwards...
-                                    frmDocItems.btnRecord.RaiseEvent(New RoutedEventArgs(Controls.Primitives.ButtonBase.ClickEvent))
+                                    frmDocItems.btnRecord.RaiseEvent(New RoutedEventArgs(Windows.Controls.Primitives.ButtonBase.ClickEvent))
                                 End If
                                 Dim oCmdUpdateINV As New SqlCommand("UPDATE tblInvoiceDoc SET bitNoPODRequired = 1 WHERE strInvDocID = @SQDocID", cn)
                                 oCmdUpdateINV.Parameters.AddWithValue("@SQDocID", FrmLocal.txtDocNumber.Text)
@@ -1351,7 +1351,7 @@ Public Class winProcessContractBilling
     ''' The search is cleared because RefreshForm shows the full list. Text left in the box would
     ''' make the check handlers treat the grid as a filtered copy.
     ''' </summary>
-    Private Sub cboContratType_SelectionChanged(sender As Object, e As Controls.SelectionChangedEventArgs)
+    Private Sub cboContratType_SelectionChanged(sender As Object, e As Windows.Controls.SelectionChangedEventArgs)
         txtSearch.Text = ""
         If cboContratType.SelectedIndex >= 0 Then
             RefreshForm(cboContratType.SelectedIndex)

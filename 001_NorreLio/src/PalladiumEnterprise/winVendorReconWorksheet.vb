@@ -175,7 +175,7 @@ Namespace NorreLio.PalladiumEnterprise
             If mSystemVariables.PL_oCurrentUser.APVendorReconciliation Then
                 If Me.dgDetails.SelectedItems.Count > 0 Then
 
-                    Dim oReconciliationMessage As New cc(CStr(Me.dgDetails.GetFocusedRowCellValue("strVendName")), CStr(Me.dgDetails.GetFocusedRowCellValue("strVendDesc")), CDec(Me.dgDetails.GetFocusedRowCellValue("decBalDue")), True, dtpReconDate.DateTime, CStr(Me.dgDetails.GetFocusedRowCellValue("strCurrency")))
+                    Dim oReconciliationMessage As New winVendorrecon(CStr(Me.dgDetails.GetFocusedRowCellValue("strVendName")), CStr(Me.dgDetails.GetFocusedRowCellValue("strVendDesc")), CDec(Me.dgDetails.GetFocusedRowCellValue("decBalDue")), True, dtpReconDate.DateTime, CStr(Me.dgDetails.GetFocusedRowCellValue("strCurrency")))
                     Dim strVendName = CStr(Me.dgDetails.GetFocusedRowCellValue("strVendName"))
                     oReconciliationMessage.ShowDialog()
 
@@ -241,11 +241,11 @@ Namespace NorreLio.PalladiumEnterprise
 
                 Select Case result
 
-                    Case DialogResult.Yes
+                    Case System.Windows.Forms.DialogResult.Yes
                         blnPInt = True
-                    Case DialogResult.No
+                    Case System.Windows.Forms.DialogResult.No
                         blnPInt = False
-                    Case DialogResult.Cancel
+                    Case System.Windows.Forms.DialogResult.Cancel
                         Exit Sub
 
                 End Select

@@ -45,7 +45,7 @@ Partial Public Class arJournalEnt
     Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.Period = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.DisplayComment = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
-    Me.DsJournalEnt1 = New NorreLio.PalladiumEnterprise.dsJournalEnt()
+    Me.DsJournalEnt1 = New Global.Palladium.Reports.dsJournalEnt()
     Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     Me.Footer = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
     CType(Me.Account1, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -18,18 +18,6 @@ Partial Public Class dsIBTDeliverAdvice
         
         
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblIBTDelivaryAdviceSerialRowChanging As tblIBTDelivaryAdviceSerialRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblIBTDelivaryAdviceSerialRowChanged As tblIBTDelivaryAdviceSerialRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblIBTDelivaryAdviceSerialRowDeleting As tblIBTDelivaryAdviceSerialRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblIBTDelivaryAdviceSerialRowDeleted As tblIBTDelivaryAdviceSerialRowChangeEventHandler
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Overloads Sub AddtblIBTDelivaryAdviceSerialRow(ByVal row As tblIBTDelivaryAdviceSerialRow)

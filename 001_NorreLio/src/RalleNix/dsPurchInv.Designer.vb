@@ -468,18 +468,6 @@ Partial Public Class dsPurchInv
             End Get
         End Property
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTSerialRowChanging As tblInvoiceDocPDTSerialRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTSerialRowChanged As tblInvoiceDocPDTSerialRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTSerialRowDeleting As tblInvoiceDocPDTSerialRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Event tblInvoiceDocPDTSerialRowDeleted As tblInvoiceDocPDTSerialRowChangeEventHandler
-        
     End Class
     
 End Class

@@ -111,17 +111,6 @@ Partial Public Class frmSales
     ''' and never set access.
     ''' </summary>
 
-    ''' <summary>
-    ''' Declared with no As clause, so the field is typed Object and starts as Nothing. That only
-    ''' compiles with Option Strict Off. When it is tested as a condition, the value goes through
-    ''' late-bound conversion, and Nothing converts to False.
-    ''' </summary>
-    Private blnBuyoutItemSelected
-    ''' <summary>
-    ''' Also typed Object because there is no As clause. It reads as Nothing, not False, until
-    ''' something is assigned.
-    ''' </summary>
-    Private blnBuyoutsPreviouslySelected
 
     ''' <summary>
     ''' Also Public inside a Private region. Any code holding the form can overwrite it.
@@ -152,12 +141,6 @@ Partial Public Class frmSales
 
 
 
-    ''' <summary>
-    ''' In VB one trailing As clause types every name in the list, so all three are Boolean and
-    ''' start as False. The String trio on the next line works the same way and starts as Nothing.
-    ''' </summary>
-    Private blnAutoSMSQuote, blnAutoSMSSO, blnAutoSMSInv As Boolean
-    Private strAutoSMSQuote, strAutoSMSSO, strAutoSMSInv As String
 
     Private ReferenceCheckEnforced As mEnums.PL_RefCheck
     Private ReferenceNumberRequired As mEnums.PL_RefReq
@@ -173,10 +156,6 @@ Partial Public Class frmSales
     Private OverCreditLimit As mEnums.PL_AROverCreditLimit
     Private SOUnavailableOnHand As mEntEnums.PL_SOUnavailable
     Private ConfirmDeliveryDateOnSaleDocumentRequired As mEnums.PL_ARConfirmDeliveryDateOnSale
-    ''' <summary>
-    ''' Each name carries its own As clause here; all three are Boolean and start as False.
-    ''' </summary>
-    Private blnAutoCenters As Boolean, blnCenterAllocPerc As Boolean, blnIncludeOpenOrdersInCL As Boolean
 
 
 
@@ -228,11 +207,6 @@ Partial Public Class frmSales
     Private oCookie As CookieContainer
 
     ''' <summary>
-    ''' No As clause, so this is Object and starts as Nothing. A date stored here is boxed, and each
-    ''' read relies on late-bound conversion back to a date.
-    ''' </summary>
-    Private nextInstallmentDate
-    ''' <summary>
     ''' A Decimal that starts at 0 until a sale value is assigned.
     ''' </summary>
     Private ISSaleValue As Decimal
@@ -250,11 +224,6 @@ Partial Public Class frmSales
 
 #Region "Public Variables"
 
-    ''' <summary>
-    ''' Public and False until set. Whatever code sets it must also clear it, because assignment
-    ''' triggers nothing here.
-    ''' </summary>
-    Public blnLoadingOrConverting As Boolean 'Sprint #4 CR#R00024
 
 #End Region
 

@@ -15,6 +15,7 @@ using Palladium.Entities;
 using Palladium.ViewModels.HelperClasses;
 using Palladium.Common.Shared;
 using Palladium.Common.Helpers;
+using Palladium.Common.Enums;
 using System.Windows.Forms;
 using Palladium.DataAccess.Repository;
 
@@ -398,7 +399,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         //// Read all the necessary details      
 
 
-                        IEnumerable<CustomerEntity> customerEntities = await _customerOrderFormSendDB.GetCustomerInfo(IsInActive, SearchText, SelectedPriceList == null ? string.Empty : Convert.ToString(SelectedPriceList.PriceList));
+                        IEnumerable<CustomerEntity> customerEntities = CustomerOrderFormEntities;
                         IEnumerable<InvEntity> invEntities = await _customerOrderFormSendDB.GetInventoryInfo();
 
                         IEnumerable<TradeDiscountMatrixEntity> tradeDiscountMatrixEntities = await _customerOrderFormSendDB.GetTradeDiscountMatrixInfo();
@@ -427,8 +428,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                         string fileNameXlsx = string.Empty;
                         string fileNamePdf = string.Empty;
 
-                        _myStatusForm.ProgBar.Visibility = System.Windows.Visibility.Visible;
-                        _myStatusForm.ProgBar.Maximum = generationCounter;
+                        // The dialog belongs to the UI thread: this thread changes it through its dispatcher.
+                        _myStatusForm.Dispatcher.Invoke(new System.Action(() =>
+                        {
+                            _myStatusForm.ProgBar.Visibility = System.Windows.Visibility.Visible;
+                            _myStatusForm.ProgBar.Maximum = generationCounter;
+                        }));
 
                         foreach (CustomerEntity orderEntity in customerEntities)
                         {
@@ -627,20 +632,21 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         // A numeric vial size gets " units" appended, so "10"
                                         // becomes "10 units". Other text gets " allowed", and null
                                         // becomes empty.
-                                        if (double.TryParse(invEntity.VialSize, out result))
+                                        string vialSize = invEntity.VialSize;
+                                        if (double.TryParse(vialSize, out result))
                                         {
-                                            invEntity.VialSize += @" units";
+                                            vialSize += @" units";
                                         }
                                         else
                                         {
-                                            if (invEntity.VialSize == null) invEntity.VialSize = "";
-                                            else invEntity.VialSize += " allowed";
+                                            if (vialSize == null) vialSize = "";
+                                            else vialSize += " allowed";
                                         }
 
                                         // A size of "0 units" or an empty size is shown as "-".
-                                        if (invEntity.VialSize == "0 units" |
-                                            invEntity.VialSize == "" |
-                                            invEntity.VialSize == null)
+                                        if (vialSize == "0 units" |
+                                            vialSize == "" |
+                                            vialSize == null)
                                         {
                                             ((Range) worksheet.Cells[row, 4]).Value2 =
                                                 "-"; //Empty that need to be change the format into C whilst the result is not required. 
@@ -648,7 +654,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         else
                                         {
                                             ((Range) worksheet.Cells[row, 4]).Value2 =
-                                                invEntity.VialSize; //Vial Size
+                                                vialSize; //Vial Size
                                         }
 
                                         ((Range) worksheet.Cells[row, 1]).Value2 = field.CategoryCode; // Category
@@ -683,19 +689,20 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         InvEntity invEntity =
                                             invEntities.FirstOrDefault(i => i.ItemNumber == field.ProductNumber);
 
-                                        if (double.TryParse(invEntity.VialSize, out result))
+                                        string vialSize = invEntity.VialSize;
+                                        if (double.TryParse(vialSize, out result))
                                         {
-                                            invEntity.VialSize += @" units";
+                                            vialSize += @" units";
                                         }
                                         else
                                         {
-                                            if (invEntity.VialSize == null) invEntity.VialSize = "";
-                                            else invEntity.VialSize += " allowed";
+                                            if (vialSize == null) vialSize = "";
+                                            else vialSize += " allowed";
                                         }
 
-                                        if (invEntity.VialSize == "0 units" |
-                                            invEntity.VialSize == "" |
-                                            invEntity.VialSize == null)
+                                        if (vialSize == "0 units" |
+                                            vialSize == "" |
+                                            vialSize == null)
                                         {
                                             ((Range) worksheet.Cells[row, 4]).Value2 =
                                                 "-"; //Empty that need to be change the format into C whilst the result is not required. 
@@ -703,7 +710,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         else
                                         {
                                             ((Range) worksheet.Cells[row, 4]).Value2 =
-                                                invEntity.VialSize; //Vial Size
+                                                vialSize; //Vial Size
                                         }
 
                                         ((Range) worksheet.Cells[row, 1]).Value2 = field.CategoryCode; // Category
@@ -834,7 +841,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 File.Delete(fileNameXlsx);
 
                                 _myStatusForm.DoEvents();
-                                ++_myStatusForm.PgStatus.Value;
+                                _myStatusForm.Dispatcher.Invoke(new System.Action(() => { ++_myStatusForm.PgStatus.Value; }));
                             }
 
                             _myStatusForm.Dispatcher.Invoke(new System.Action(() => { ++_myStatusForm.PgStatus.Value; }));

@@ -15,7 +15,7 @@ namespace Palladium.DataAccess.Repository.AccountsReceivable
     /// Repository for customer order form data: customers, tax codes, price lists and discount
     /// matrices.
     /// </summary>
-    public class CustomerOrderFormSendDB
+    public partial class CustomerOrderFormSendDB
     {
         private CustomerOrderFormSendService _customerOrderFormSendService;
 

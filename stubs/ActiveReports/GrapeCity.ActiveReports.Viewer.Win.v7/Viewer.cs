@@ -16,7 +16,7 @@ namespace GrapeCity.ActiveReports.Viewer.Win
         private readonly ToolStripLabel _pageLabel = new ToolStripLabel();
         private readonly Panel _view = new DoubleBufferedPanel { Dock = DockStyle.Fill, AutoScroll = true, BackColor = SystemColors.AppWorkspace };
         private readonly PagePanel _canvas;
-        private SectionDocument _document;
+        private SectionDocument _document = new SectionDocument();
         private int _currentPage;
         private float _zoom = 1f;
 

@@ -122,6 +122,13 @@ namespace C1.Win.C1FlexGrid
             }
         }
 
+        /// <summary>Reads a comma-separated text file into the grid's scrollable cells.</summary>
+        public void LoadGrid(string fileName, FileFormatEnum format)
+        {
+            EndEditing(true);
+            LoadCsv(fileName, FileFlags.None);
+        }
+
         private void LoadCsv(string fileName, FileFlags flags)
         {
             var lines = File.ReadAllLines(fileName, Encoding.UTF8).Select(ParseCsvLine).ToList();

@@ -346,7 +346,11 @@ namespace C1.Win.C1FlexGrid
             }
             finally { _binding = false; }
             StructureChanged();
+            AfterDataRefresh?.Invoke(this, new ListChangedEventArgs(ListChangedType.Reset, -1));
         }
+
+        /// <summary>Raised after the bound data has been (re)loaded into the rows.</summary>
+        public event ListChangedEventHandler AfterDataRefresh;
 
         private void FillBoundRows()
         {
@@ -385,6 +389,7 @@ namespace C1.Win.C1FlexGrid
             try { FillBoundRows(); }
             finally { _binding = false; }
             StructureChanged();
+            AfterDataRefresh?.Invoke(this, e);
         }
 
         #endregion

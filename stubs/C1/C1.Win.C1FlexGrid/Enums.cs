@@ -16,6 +16,7 @@ namespace C1.Win.C1FlexGrid
     public enum DrawModeEnum { Normal, OwnerDraw }
     [Flags] public enum EditFlags { None = 0, AutoSearch = 1, CycleOnDoubleClick = 2, MultiCheck = 4, UseMnemonic = 8, All = 15 }
     [Flags] public enum FileFlags { None = 0, IncludeFixedCells = 1, VisibleOnly = 2, SelectedRowsOnly = 4, AsDisplayed = 8, SaveMergedRanges = 16 }
+    public enum FileFormatEnum { TextComma }
     public enum HighLightEnum { Never, Always, WithFocus }
     public enum KeyActionEnum { None, MoveDown, MoveAcross, MoveAcrossOut }
     [Flags] public enum PrintGridFlags { None = 0, ShowColor = 1 }

@@ -31,6 +31,15 @@ namespace C1.Win.C1FlexGrid
         public bool AllowDragging { get; set; } = true;
         public bool AllowResizing { get; set; } = true;
         public object UserData { get; set; }
+        /// <summary>The control that edits this column's cells instead of the grid's own editor.</summary>
+        public System.Windows.Forms.Control Editor { get; set; }
+        // A column's data type, format, data map and alignments, reached through RowCol as callers
+        // cast columns to it; they live in the Column.
+        public Type DataType { get => (this as Column)?.DataType; set { if (this is Column c) c.DataType = value; } }
+        public string Format { get => (this as Column)?.Format; set { if (this is Column c) c.Format = value; } }
+        public IDictionary DataMap { get => (this as Column)?.DataMap; set { if (this is Column c) c.DataMap = value; } }
+        public TextAlignEnum TextAlign { get => (this as Column)?.TextAlign ?? TextAlignEnum.GeneralCenter; set { if (this is Column c) c.TextAlign = value; } }
+        public TextAlignEnum TextAlignFixed { get => (this as Column)?.TextAlignFixed ?? TextAlignEnum.GeneralCenter; set { if (this is Column c) c.TextAlignFixed = value; } }
 
         public CellStyle Style
         {
@@ -173,7 +182,6 @@ namespace C1.Win.C1FlexGrid
         public string EditMask { get; set; }
         public string ComboList { get => _comboList; set => _comboList = value; }
         public IDictionary DataMap { get => _dataMap; set { _dataMap = value; Grid?.Invalidate(); } }
-        public System.Windows.Forms.Control Editor { get; set; }
         public bool AllowSorting { get; set; } = true;
         public bool AllowFiltering { get; set; } = true;
         public SortFlags Sort { get; set; }
@@ -348,6 +356,9 @@ namespace C1.Win.C1FlexGrid
     {
         internal ColumnCollection(C1FlexGrid grid) : base(grid) { DefaultSize = 75; }
         internal override Column Create() => new Column();
+
+        /// <summary>Appends count columns.</summary>
+        public void Add(int count) { for (int i = 0; i < count; i++) Add(); }
 
         public Column this[string name] =>
             Items.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase))

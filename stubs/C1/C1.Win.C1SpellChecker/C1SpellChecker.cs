@@ -17,8 +17,11 @@ namespace C1.Win.C1SpellChecker
 
     public class UserDictionary : SpellDictionaryBase { }
 
-    public class C1SpellChecker : Component
+    public class C1SpellChecker : Component, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
+
         private readonly HashSet<Control> _active = new HashSet<Control>();
         private readonly HashSet<Control> _checked = new HashSet<Control>();
 

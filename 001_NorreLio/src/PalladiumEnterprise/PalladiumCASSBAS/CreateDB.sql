@@ -3125,7 +3125,14 @@ CREATE TABLE [dbo].[tblBuyers] (
 GO
 
 CREATE TABLE [dbo].[tblBuyersF] (
-    [strBuyerName] nvarchar(255) NULL
+    [strBuyerName] nvarchar(255) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 
@@ -7927,6 +7934,7 @@ CREATE TABLE [dbo].[tblSerialNumberTracking] (
 GO
 
 CREATE TABLE [dbo].[tblServiceTypes] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
     [strServiceTypeCode] nvarchar(100) NULL,
     [strServiceTypeDesc] nvarchar(255) NULL,
     [bitInactive] bit NULL DEFAULT 0
@@ -23493,4 +23501,36 @@ INSERT INTO [dbo].[tblAccountClass] ([intAcctClassID], [intAcctTypeID], [strDefa
     (43, 5, N'Income Tax Expense', N'Income Tax Expense'),
     (44, 5, N'Non-Operating Expense', N'Non-Operating Expense'),
     (45, 5, N'Loss', N'Loss')
+GO
+
+CREATE TABLE [dbo].[tblAuthorizeTracking] (
+    [lngID] bigint IDENTITY(1,1) NOT NULL,
+    [strDocNumber] nvarchar(50) NULL,
+    [intDocType] int NULL,
+    [bitAdjust] bit NULL DEFAULT 0,
+    [strAuthUserName] nvarchar(100) NULL,
+    [strUserName] nvarchar(100) NULL,
+    [intChangeType] int NULL,
+    [strReasonCode] nvarchar(100) NULL,
+    [strPartNumber] nvarchar(50) NULL,
+    [decOverdueValue] decimal(18,4) NULL,
+    [decTransactionValue] decimal(18,4) NULL,
+    [dteCreated] datetime NULL
+)
+GO
+
+-- Splits a delimited list into a one-column table ([Data]); 001's reports filter with
+-- "x IN (SELECT Data FROM dbo.Split(@List, ','))" (inventory sales, serial number tracking).
+-- Empty items are left out.
+CREATE FUNCTION [dbo].[Split]
+(
+    @String nvarchar(max),
+    @Delimiter nvarchar(10)
+)
+RETURNS @Result TABLE ([Data] nvarchar(4000))
+AS
+BEGIN
+    INSERT INTO @Result ([Data]) SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@String, @Delimiter);
+    RETURN;
+END
 GO

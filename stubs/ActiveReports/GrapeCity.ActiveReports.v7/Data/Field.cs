@@ -7,7 +7,7 @@ using System.ComponentModel;
 
 namespace GrapeCity.ActiveReports.Data
 {
-    public enum FieldTypeEnum { None, Boolean, Currency, Date, Double, Integer, String, Calculated, UnboundFormula, RunningFormula }
+    public enum FieldTypeEnum { None, Boolean, Currency, Date, Double, Integer, String, Calculated, UnboundFormula, RunningFormula, Decimal }
 
     public class Field : Component
     {

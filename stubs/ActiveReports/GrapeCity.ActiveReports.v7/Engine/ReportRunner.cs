@@ -46,6 +46,7 @@ namespace GrapeCity.ActiveReports.Engine
         {
             _r.Stopped = false;
             _r.Document.Pages.Clear();
+            foreach (var cf in _r.CalculatedFields) if (string.IsNullOrWhiteSpace(cf.Formula)) cf.Value = cf.DefaultValue;
             _r.OnReportStart();
             Prepare();
             var rows = OpenData();
@@ -232,6 +233,8 @@ namespace GrapeCity.ActiveReports.Engine
             if (_r.DataSource != null && _r.HasFetchData) _r.OnFetchData(new FetchEventArgs());
             foreach (var cf in _r.CalculatedFields)
             {
+                // A field without a formula is the report code's own: it keeps what the code set, row to row.
+                if (string.IsNullOrWhiteSpace(cf.Formula)) continue;
                 object v = cf.DefaultValue;
                 if (!string.IsNullOrWhiteSpace(cf.Formula))
                 {

@@ -1,0 +1,54 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' Data set of the financial statements (arBalSheet, arIncome, arIncomeGP, arIncomeDept): table
+''' tblBalSheet, one row per account filled by position by the report screens: account number and
+''' description, type, group code, balance, class name and id, sub-account total flag and balance,
+''' the group sequence, the drill-down account list and the department; tblSubAcctDetails holds the
+''' sub-account segments the segment filter chose.
+''' </summary>
+Public Class dsBalSheet
+    Inherits System.Data.DataSet
+
+    Private ReadOnly _tblBalSheet As System.Data.DataTable
+    Private ReadOnly _tblSubAcctDetails As System.Data.DataTable
+
+    Public Sub New()
+        Me.DataSetName = "dsBalSheet"
+        _tblBalSheet = New System.Data.DataTable("tblBalSheet")
+        With _tblBalSheet.Columns
+            .Add("GLNumber", GetType(String))
+            .Add("Description", GetType(String))
+            .Add("Type", GetType(Integer))
+            .Add("GroupCode", GetType(Integer))
+            .Add("Balance", GetType(Decimal))
+            .Add("AccountClass", GetType(String))
+            .Add("intAccClass", GetType(Integer))
+            .Add("SubAccTotal", GetType(Integer))
+            .Add("SubAccBalance", GetType(Decimal))
+            .Add("GroupSeq", GetType(Integer))
+            .Add("GLNumber2", GetType(String))
+            .Add("Dept", GetType(String))
+        End With
+        Me.Tables.Add(_tblBalSheet)
+        _tblSubAcctDetails = New System.Data.DataTable("tblSubAcctDetails")
+        With _tblSubAcctDetails.Columns
+            .Add("SubAcctNumber", GetType(String))
+            .Add("Description", GetType(String))
+            .Add("SegmentID", GetType(Integer))
+        End With
+        Me.Tables.Add(_tblSubAcctDetails)
+    End Sub
+
+    Public ReadOnly Property tblBalSheet As System.Data.DataTable
+        Get
+            Return _tblBalSheet
+        End Get
+    End Property
+
+    Public ReadOnly Property tblSubAcctDetails As System.Data.DataTable
+        Get
+            Return _tblSubAcctDetails
+        End Get
+    End Property
+End Class
+End Namespace
