@@ -1,0 +1,34 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' Data set of the project claim statement (arPrjClaimStatementsSummary): table tblSalesOrdersSUM
+''' with the columns of SPProjClaimStatements that the report binds (project, order, reference,
+''' details, date, order total, still open, invoiced, balance); frmRptPrjClaimStatements fills it
+''' with a data adapter.
+''' </summary>
+Public Class dsPrjClaimStatementsSum
+    Inherits System.Data.DataSet
+
+    Private ReadOnly _tblSalesOrdersSUM As System.Data.DataTable
+
+    Public Sub New()
+        Me.DataSetName = "dsPrjClaimStatementsSum"
+        _tblSalesOrdersSUM = New System.Data.DataTable("tblSalesOrdersSUM")
+        _tblSalesOrdersSUM.Columns.Add("strProjNumber", GetType(String))
+        _tblSalesOrdersSUM.Columns.Add("strDocID", GetType(String))
+        _tblSalesOrdersSUM.Columns.Add("strReference", GetType(String))
+        _tblSalesOrdersSUM.Columns.Add("strAddInfo", GetType(String))
+        _tblSalesOrdersSUM.Columns.Add("dteJournalDate", GetType(Date))
+        _tblSalesOrdersSUM.Columns.Add("decTotal", GetType(Decimal))
+        _tblSalesOrdersSUM.Columns.Add("decOpenOrders", GetType(Decimal))
+        _tblSalesOrdersSUM.Columns.Add("decInvoiced", GetType(Decimal))
+        _tblSalesOrdersSUM.Columns.Add("decBalance", GetType(Decimal))
+        Me.Tables.Add(_tblSalesOrdersSUM)
+    End Sub
+
+    Public ReadOnly Property tblSalesOrdersSUM As System.Data.DataTable
+        Get
+            Return _tblSalesOrdersSUM
+        End Get
+    End Property
+End Class
+End Namespace
