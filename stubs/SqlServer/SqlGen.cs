@@ -666,9 +666,10 @@ sealed class SqlGen
             case InPredicate i:
             {
                 var lt = TypeOf(i.Expression, sc);
-                string l = Expr(i.Expression, sc);
+                List<ColInfo> qc = null;
+                string list = i.Subquery != null ? Query(i.Subquery.QueryExpression, sc, out qc) : string.Join(", ", i.Values.Select(v => ExprAs(v, lt, sc)));
+                string l = ExprAs(i.Expression, qc != null ? qc.FirstOrDefault()?.Type : i.Values.Select(v => TypeOf(v, sc)).Where(t => t != null).Aggregate((SqlType)null, (a, t) => a == null ? t : Higher(a, t)), sc);
                 if (lt == null || !lt.IsNumeric) l = $"({l}) COLLATE TSQL";
-                string list = i.Subquery != null ? Query(i.Subquery.QueryExpression, sc, out _) : string.Join(", ", i.Values.Select(v => ExprAs(v, lt, sc)));
                 return $"{l} {(i.NotDefined ? "NOT " : "")}IN ({list})";
             }
             case LikePredicate l:
@@ -676,7 +677,7 @@ sealed class SqlGen
             case BooleanTernaryExpression t:
             {
                 var ft = TypeOf(t.FirstExpression, sc);
-                string x = Expr(t.FirstExpression, sc);
+                string x = ExprAs(t.FirstExpression, TypeOf(t.SecondExpression, sc), sc);
                 if (ft == null || !ft.IsNumeric) x = $"({x}) COLLATE TSQL";
                 return $"{x} {(t.TernaryExpressionType == BooleanTernaryExpressionType.NotBetween ? "NOT " : "")}BETWEEN {ExprAs(t.SecondExpression, ft, sc)} AND {ExprAs(t.ThirdExpression, ft, sc)}";
             }
@@ -685,9 +686,11 @@ sealed class SqlGen
         }
     }
 
-    /// <summary>An expression compared with a value of another type: a date string becomes the stored form of a date.</summary>
+    /// <summary>An expression compared with a value of another type: a date string becomes the stored form of a date,
+    /// a character expression compared with a number is converted to the number's type (data type precedence).</summary>
     string ExprAs(ScalarExpression e, SqlType other, Scope sc)
     {
+        if (other?.IsNumeric == true && TypeOf(e, sc)?.Kind == Kind.String) return $"tsql_convert({Lit(other.ToString())}, {Expr(e, sc)}, NULL)";
         if (other?.Kind == Kind.Date && e is StringLiteral s && SqlType.TryParseDate(s.Value, out var d)) return P(SqlType.FormatDate(d));
         if (other?.Kind == Kind.Guid && e is StringLiteral g && Guid.TryParse(g.Value, out var gv)) return P(gv.ToString().ToUpperInvariant());
         if (other?.Kind is Kind.Date && e is VariableReference && TypeOf(e, sc)?.Kind == Kind.String) return $"tsql_try_convert('DATETIME', {Expr(e, sc)}, NULL)";

@@ -460,7 +460,7 @@ Partial Public Class frmCustomer
                 For Each lvwLocationItem As ListViewItem In lvwLocations.Items
                     ' Check if new location name already exists
                     If StrComp(lvwLocationItem.Text, Dialog.txtName.Text, CompareMethod.Text) = 0 Then
-                        Throw New Palladium.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
                     End If
                 Next
 
@@ -609,7 +609,7 @@ Partial Public Class frmCustomer
                     For Each lvwLocationItem As ListViewItem In lvwLocations.Items
                         ' Check if edit location name already exists
                         If lvwLocationItem.Index <> lvwLocations.SelectedItems(0).Index AndAlso StrComp(lvwLocationItem.Text, Dialog.txtName.Text, CompareMethod.Text) = 0 Then
-                            Throw New Palladium.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
+                            Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("This location name already exists. Please change location name and try again.")
                         End If
                     Next
 

@@ -60,13 +60,13 @@ Public Class clFormDocSets
         End Try
     End Sub
 
-    Default Public ReadOnly Property FormDoc(ByVal Index As Integer) As cFormDocs
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As cFormDocs
         Get
             Return CType(InnerList(Index), cFormDocs)
         End Get
     End Property
 
-    Default Public ReadOnly Property FormDoc(ByVal Name As String, ByVal Type As Integer) As cFormDocs
+    Default Public ReadOnly Property Item(ByVal Name As String, ByVal Type As Integer) As cFormDocs
         Get
             For i As Integer = 0 To InnerList.Count - 1
                 Dim SaleTypeSet As cFormDocs = CType(InnerList(i), cFormDocs)

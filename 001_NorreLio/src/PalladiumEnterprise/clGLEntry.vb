@@ -153,7 +153,7 @@ Partial Friend Class clGLEntry
     ''' Amounts are unsigned, and AmountIsCredit alone gives the side.
     ''' </summary>
     Friend Sub AddEntry(ByVal GLNumber As String, ByVal HomeAmount As Decimal, ByVal AmountIsCredit As Boolean,
-                    ByVal Comment As String, ByVal Department As Integer, Optional ByVal ForeignAmount As Decimal = 0,
+                    ByVal Comment As String, Optional ByVal Department As Integer = 0, Optional ByVal ForeignAmount As Decimal = 0,
                     Optional ByVal Source As String = "", Optional ByVal ForeignBank As Boolean = False,
                     Optional ByVal Currency As String = "", Optional ByVal Exchange As Decimal = 0, Optional ByVal Journal As Boolean = False, Optional ByVal IsVerified As Boolean = False,
                     Optional ByVal Formula As String = "", Optional ByVal IsRevaluated As Boolean = False)

@@ -375,7 +375,7 @@ Partial Public Class frmCustomer
         Dim strError As Boolean = True
         Dim blnSetError As Boolean = False
 
-        Dim objKenyaTaxHelper As New KenyaTaxHelper()
+        Dim objKenyaTaxHelper As New Global.Palladium.BusinessService.HelperService.KenyaTaxHelper()
 
         Dim finalAddress As String
         Dim streetName = txtStreet1.Text.Trim().ToString()

@@ -354,7 +354,7 @@ Partial Public Class frmCustomer
                 ' The external lookup runs only when the company option is 1. Otherwise the
                 ' coordinates are written as 0, 0.
                 If IsUserTrackingActivate() = 1 Then
-                    coordinates = Palladium.Common.Helpers.CommonFunctions.GetLaitudeLongitude(test)
+                    coordinates = Global.Palladium.Common.Helpers.CommonFunctions.GetLaitudeLongitude(test)
                 Else
                     coordinates.Latitude = latitude
                     coordinates.Longitude = longitude
@@ -374,7 +374,7 @@ Partial Public Class frmCustomer
     End Sub
     Private Sub btnCRM_Click(sender As Object, e As EventArgs) Handles btnCRM.Click
         Try
-            Dim crmDashboard As Palladium.Views.CRM.CRMDashboard = New Palladium.Views.CRM.CRMDashboard(crmWinDBCallViewModel.GetCRMActivtiyViewModelForDashboard(Me.txtCustNumber.Text, _cRMCount))
+            Dim crmDashboard As Global.Palladium.Views.CRM.CRMDashboard = New Global.Palladium.Views.CRM.CRMDashboard(crmWinDBCallViewModel.GetCRMActivtiyViewModelForDashboard(Me.txtCustNumber.Text, _cRMCount))
             crmDashboard.ShowDialog()
             ' Re-read after the dashboard closes so the caption reflects activities added or
             ' removed there.

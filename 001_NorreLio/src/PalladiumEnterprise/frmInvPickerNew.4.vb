@@ -278,7 +278,7 @@ Partial Public Class frmInvPickerNew
             ' The picker and its handlers are created only once, so repeated refreshes don't
             ' attach the handlers twice.
             If _pickercontrol Is Nothing Then
-                _pickercontrol = New Palladium.Controls.WinPickerControl()
+                _pickercontrol = New WinPickerControl()
                 AddHandler _pickercontrol.thisView.FocusedRowChanged, AddressOf TableView_FocusedRowChanged
                 AddHandler _pickercontrol.thisView.EndSorting, AddressOf TableView_CustomSortChanged
             End If

@@ -9,11 +9,11 @@ Public Class frmRptAssetDisposalsSetup
         ' once and not over a prior choice.
         If optSortNumber.Checked = False Then   'Value on optSortNumber to default to
 
-            dtpStart.Value = Palladium.Common.Settings.mSysVariables.dteSessionDate()
-            dtpStart.MaxDate = Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds()
+            dtpStart.Value = Palladium.Common.Settings.mSysVariables.dteSessionDate
+            dtpStart.MaxDate = Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
 
-            dtpFinish.Value = Palladium.Common.Settings.mSysVariables.dteSessionDate()
-            dtpFinish.MaxDate = Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds()
+            dtpFinish.Value = Palladium.Common.Settings.mSysVariables.dteSessionDate
+            dtpFinish.MaxDate = Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
 
             optSortNumber.Checked = True
 

@@ -1193,7 +1193,7 @@ StayOpen:
                                 'Create a JE
                                 '1. Create JE instance. The journal date must be set, this is
                                 ' used to lookup the period.
-                                Dim JE As New clGLEntry(trnNew, datDateDueAP, mSystemVariables.PL_HomeCurrencyCode, 1)
+                                Dim JE As New clGLEntry(trnNew, datDateDueAP, mSystemVariables.PL_HomeCurrencyCode, 1, False)
                                 '2. Set the JE header data. 
                                 JE.CallingModule = clGLEntry.JournalModule.aecjm_GeneralJournal
                                 JE.BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Misc
@@ -1242,7 +1242,7 @@ StayOpen:
                                 'Create a JE
                                 '1. Create JE instance. The journal date must be set, this is
                                 ' used to lookup the period.
-                                Dim JE As New clGLEntry(trnNew, datDateDuePP, mSystemVariables.PL_HomeCurrencyCode, 1)
+                                Dim JE As New clGLEntry(trnNew, datDateDuePP, mSystemVariables.PL_HomeCurrencyCode, 1, False)
                                 '2. Set the JE header data. 
                                 JE.CallingModule = clGLEntry.JournalModule.aecjm_GeneralJournal
                                 JE.BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Misc

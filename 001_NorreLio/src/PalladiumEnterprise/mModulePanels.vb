@@ -11,6 +11,18 @@ Friend Module mModulePanels
             MsgBox(strForm & " is not available in this version.", MsgBoxStyle.Information, Application.ProductName)
             Exit Sub
         End If
+        ' A report item names the report's setup dialog (frmRptXSetup or frmRptXSet); the report's
+        ' viewer (frmRptX) holds that dialog as its OptionsForm and shows it when it loads, so the
+        ' viewer is what opens.
+        For Each strSuffix As String In {"Setup", "Set"}
+            If Not strForm.EndsWith(strSuffix, StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim viewer As Type = t.Assembly.GetType("NorreLio.PalladiumEnterprise." & strForm.Substring(0, strForm.Length - strSuffix.Length))
+            Dim fld As Reflection.FieldInfo = If(viewer Is Nothing, Nothing, viewer.GetField("OptionsForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public))
+            If fld IsNot Nothing AndAlso fld.FieldType Is t Then
+                t = viewer
+                Exit For
+            End If
+        Next
         CType(Activator.CreateInstance(t, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, args, Nothing), Form).Show()
     End Sub
 End Module

@@ -147,6 +147,25 @@ namespace DevExpress.XtraGrid.Views.Grid
         }
 
         public GridHitInfo CalcHitInfo(int x, int y) => CalcHitInfo(new Point(x, y));
+
+        /// <summary>The sort columns: the one the shown table is sorted by (its header clicked), else the
+        /// columns given a SortOrder, by SortIndex.</summary>
+        public GridColumnSortInfoCollection SortInfo
+        {
+            get
+            {
+                if (Table?.SortedColumn?.Tag is GridColumn sorted && Table.SortOrder != SortOrder.None)
+                {
+                    sorted.SortOrder = Table.SortOrder == SortOrder.Ascending ? DevExpress.Data.ColumnSortOrder.Ascending : DevExpress.Data.ColumnSortOrder.Descending;
+                    return new GridColumnSortInfoCollection(new[] { new GridColumnSortInfo(sorted, sorted.SortOrder) });
+                }
+                var list = new System.Collections.Generic.List<GridColumnSortInfo>();
+                foreach (GridColumn c in Columns)
+                    if (c.SortOrder != DevExpress.Data.ColumnSortOrder.None) list.Add(new GridColumnSortInfo(c, c.SortOrder));
+                list.Sort((a, b) => a.Column.SortIndex.CompareTo(b.Column.SortIndex));
+                return new GridColumnSortInfoCollection(list);
+            }
+        }
     }
 }
 

@@ -492,7 +492,9 @@ namespace DevExpress.XtraGrid.Views.Base
         /// <summary>Reads back what SaveLayoutToXml wrote; columns the file does not name keep their settings.</summary>
         public void RestoreLayoutFromXml(string xmlFile)
         {
-            var root = XDocument.Load(xmlFile).Root;
+            XElement root;
+            // Read as a file (as Save wrote it), not as a URI, so the path means the same file.
+            using (var stream = System.IO.File.OpenRead(xmlFile)) root = XDocument.Load(stream).Root;
             rebuilding = true;
             try
             {

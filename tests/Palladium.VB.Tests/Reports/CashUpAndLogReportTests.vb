@@ -1,6 +1,6 @@
 ' 001's cash-up report (frmRptCashUp with frmRptCashUpSet) and company log-in history
 ' (frmRptCoHist with frmRptCoHistSetup): the setup's OK runs each report's SQL against a CreateDB
-' company on the SQL Server stand-in.
+' company on the SQL Server stand-in; the menu's report item opens the viewer, which asks for its options.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -40,6 +40,21 @@ Namespace Reports
                 Dim rows = ReportSetupRun.Field(Of arCashUp)(frm, "aReport").DsCashUp1.Tables("tblCashUp").Rows.Cast(Of DataRow)().ToList()
                 Assert.Equal({"R1|120.0000|INV7|ACME Acme Ltd"}, rows.Select(Function(r) String.Join("|", r("Source"), CDec(r("Total")).ToString("0.0000", Globalization.CultureInfo.InvariantCulture), r("Document Number"), r("CustVend Name"))).ToArray())
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub MenuItemNamingTheSetupOpensTheReportsViewerWhichAsksForIt()
+            mSystemVariables.cn = New SqlConnection(server.CreateCompany())
+            Dim owner As Form = Nothing
+            Palladium.VB.Tests.Forms.DialogPlay.Play(Sub() OpenModuleForm("frmRptCashUpSet"),
+                Function(dlg)
+                    If TypeOf dlg IsNot frmRptCashUpSet Then Return False
+                    owner = dlg.Owner
+                    dlg.DialogResult = DialogResult.Cancel
+                    Return True
+                End Function)
+            Assert.IsType(Of frmRptCashUp)(owner)
+            owner.Dispose()
         End Sub
 
         <Fact>

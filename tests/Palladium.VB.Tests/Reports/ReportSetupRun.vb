@@ -11,9 +11,19 @@ Namespace Reports
             Dim strError As String = Nothing
             Dim intSetups As Integer = 0
             Dim blnBusy As Boolean = False
+            Dim dteDeadline As Date = Date.Now.AddSeconds(90)
             Using clicker As New Timer With {.Interval = 100}
                 AddHandler clicker.Tick,
                     Sub()
+                        If Date.Now > dteDeadline Then
+                            ' Past the deadline every dialog is cancelled, so the test fails instead of waiting for ever.
+                            For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                If frm Is viewer OrElse Not frm.Visible OrElse Not frm.Modal Then Continue For
+                                If strError Is Nothing Then strError = "still open: " & frm.Text
+                                frm.DialogResult = DialogResult.Cancel
+                            Next
+                            Exit Sub
+                        End If
                         ' A tick that comes while an earlier one waits in a dialog's loop leaves it alone.
                         If blnBusy Then Exit Sub
                         blnBusy = True

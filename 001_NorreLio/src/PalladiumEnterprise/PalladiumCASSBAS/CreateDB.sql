@@ -5147,7 +5147,21 @@ GO
 CREATE TABLE [dbo].[tblInvPurchaseTargetBudgetInfo] (
     [strTransactionType] nvarchar(100) NULL,
     [strDocNumber] nvarchar(100) NULL,
-    [intLineNo] int NULL
+    [intLineNo] int NULL,
+    [strPartNumber] nvarchar(100) NULL,
+    [strDesc] nvarchar(255) NULL,
+    [strVendName] nvarchar(100) NULL,
+    [dteDate] datetime NULL,
+    [decPeriodBudget] decimal(19,4) NULL DEFAULT 0,
+    [decPeriodCommitment] decimal(19,4) NULL DEFAULT 0,
+    [decPeriodVariance] decimal(19,4) NULL DEFAULT 0,
+    [decYearToDateBudget] decimal(19,4) NULL DEFAULT 0,
+    [decYearToDateCommitment] decimal(19,4) NULL DEFAULT 0,
+    [decYearToDateVariance] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [strReference] nvarchar(255) NULL,
+    [strApprovedBy] nvarchar(255) NULL,
+    [strReasonCode] nvarchar(255) NULL
 )
 GO
 

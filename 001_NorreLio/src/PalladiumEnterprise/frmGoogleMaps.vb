@@ -1,0 +1,13 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' The map window of an address. The map service it showed can't be had here: this plain
+''' stand-in window shows the address it is given (its parts joined, blanks left out).
+''' </summary>
+Public Class frmGoogleMaps
+
+    Public Sub SetLocation(ByVal ParamArray AddressParts() As String)
+        txtAddress.Text = String.Join(", ", AddressParts.Where(Function(s) Not String.IsNullOrWhiteSpace(s)).Select(Function(s) s.Trim()))
+    End Sub
+
+End Class
+End Namespace
