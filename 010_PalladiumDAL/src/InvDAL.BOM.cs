@@ -94,6 +94,14 @@ namespace Palladium.DAL
 
         [DataMember(IsRequired = false)]
         public bool bitProductionBin { get; set; }
+
+        /// <summary>The lot held in this bin, which the serial/lot dialog matches its lot rows by.</summary>
+        [DataMember(IsRequired = false)]
+        public string strLot { get; set; }
+
+        /// <summary>The stock-transaction packing line the lot came in on (the serial/lot grid's column 17).</summary>
+        [DataMember(IsRequired = false)]
+        public long lngInvStockTransPackingLineId { get; set; }
     }
 
     /// <summary>
