@@ -1164,7 +1164,7 @@ Public Class clSerialNumbers
         InnerList.Add(MessageObject)
     End Sub
 
-    Default Public ReadOnly Property SerialNumbers(ByVal Index As Integer) As clSerialNumber
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As clSerialNumber
         Get
             ' An Index outside 0 to Count - 1 throws ArgumentOutOfRangeException from the inner
             ' list.

@@ -1,0 +1,142 @@
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class frmSales
+
+    ' The item grid has one layout, SalesGridCols (frmSales.61). The pieces of this form name its
+    ' columns in several ways (COL_ constants, ColIndex, SalesColumnNo, PL_FlexColumns, GridProp,
+    ' mCols); each name below is the SalesGridCols column that holds what its readers put there.
+
+    Private Const COL_PARTNO As Integer = SalesGridCols.Number
+    Private Const COL_DESC As Integer = SalesGridCols.Description
+    Private Const COL_STORAGE_BIN As Integer = SalesGridCols.Location
+    Private Const COL_QTY As Integer = SalesGridCols.Qty
+    Private Const COL_UNIT As Integer = SalesGridCols.Unit
+    Private Const COL_SEL_PRICE As Integer = SalesGridCols.Price
+    Private Const COL_DISC_PERC As Integer = SalesGridCols.Discount
+    Private Const COL_LINE_MARGIN_PERC As Integer = SalesGridCols.Margin
+    Private Const COL_TAX_CODE As Integer = SalesGridCols.TaxCode
+    Private Const COL_TAX_AMT As Integer = SalesGridCols.Tax
+    Private Const COL_TOT_EXCL As Integer = SalesGridCols.Amount
+    Private Const COL_TAX_LINE As Integer = SalesGridCols.TaxOject
+    Private Const COL_TYPE As Integer = SalesGridCols.Type
+    Private Const COL_ALLOW_PRICE_CHG As Integer = SalesGridCols.AllowChgPrice
+    Private Const COL_USER_DEFINED_1 As Integer = SalesGridCols.Inv1
+    Private Const COL_USER_DEFINED_2 As Integer = SalesGridCols.Inv2
+    Private Const COL_USER_DEFINED_3 As Integer = SalesGridCols.Inv3
+    Private Const COL_USER_DEFINED_4 As Integer = SalesGridCols.Inv4
+    Private Const COL_USER_DEFINED_5 As Integer = SalesGridCols.Inv5
+    Private Const COL_USER_DEFINED_6 As Integer = SalesGridCols.Inv6
+    Private Const COL_DISC_PERC_BACKUP As Integer = SalesGridCols.DiscountInvisible
+    Private Const COL_DISC_AMT As Integer = SalesGridCols.DiscountTax
+    Private Const COL_DOC_QTY As Integer = SalesGridCols.StockQty
+    Private Const COL_UNIT_BACKUP As Integer = SalesGridCols.StockUnit
+    Private Const COL_INV_QTY As Integer = SalesGridCols.OrigSOQtyStock
+    Private Const COL_SERIAL_NUMBER As Integer = SalesGridCols.SerialLot
+    Private Const COL_SERIAL_NUMBER_BACKUP As Integer = SalesGridCols.InventorySerialNumber
+    Private Const COL_SEL_PRICE_BACKUP As Integer = SalesGridCols.OrigPrice
+    Private Const COL_UNIT_MULTIPLIER As Integer = SalesGridCols.SellFromStock
+    Private Const COL_REMAINING_QTY As Integer = SalesGridCols.RemainOnSOStock
+    Private Const COL_UNIT_COST As Integer = SalesGridCols.Cost
+    Private Const COL_QTY_BACKUP_SO As Integer = SalesGridCols.OrigQtyRemain
+    Private Const COL_IMAGE_COUNT As Integer = SalesGridCols.ImageCount
+    Private Const COL_SALES_PERSON As Integer = SalesGridCols.SalesPerson
+    Private Const COL_SERIAL_ROW_TO_ID As Integer = SalesGridCols.DimensionGUID
+    Private Const COL_SALES_PERSON_BACKUP As Integer = SalesGridCols.PreviousSalesPerson
+    Private Const COL_LINK_FROM As Integer = SalesGridCols.BitSOToSI
+    Private Const COL_MARGIN_BELOW_MIN As Integer = SalesGridCols.MarginOverride
+    Private Const COL_WEIGHT_CL As Integer = SalesGridCols.ItemWeight
+    Private Const COL_VOLUMETRIC_CL As Integer = SalesGridCols.VolumetricWeight
+    Private Const COL_UOM As Integer = SalesGridCols.UnitOfMeasureWeight
+    Private Const COL_HAS_UPSELL_ITEMS As Integer = SalesGridCols.BitUpSellItemLaunched
+    Private Const COL_COMP_MAT_COST_PRICE As Integer = SalesGridCols.bitAutobuild
+
+    Private Enum ColIndex
+        PartNumber = SalesGridCols.Number
+        PartDesc = SalesGridCols.Description
+        WarehouseCode = SalesGridCols.Location
+        Quantity = SalesGridCols.Qty
+        BinNumber = SalesGridCols.BinCode
+        Unit = SalesGridCols.Unit
+        UnitPriceInc = SalesGridCols.Price
+        DiscountPerc = SalesGridCols.Discount
+        TaxClass = SalesGridCols.TaxCode
+        TaxAmount = SalesGridCols.Tax
+        LineTotal = SalesGridCols.Amount
+        TaxObject = SalesGridCols.TaxOject
+        LineType = SalesGridCols.Type
+        LineStockPriceChange = SalesGridCols.AllowChgPrice
+        StockQuantity = SalesGridCols.StockQty
+        StockUnit = SalesGridCols.StockUnit
+        IsSerialItem = SalesGridCols.SerialLot
+        SerialStatus = SalesGridCols.InventorySerialNumber
+        StockUnits = SalesGridCols.SellFromStock
+        StockQtyRemain = SalesGridCols.RemainOnSOStock
+        Cost = SalesGridCols.Cost
+        InvImageCount = SalesGridCols.ImageCount
+        GuidCol = SalesGridCols.DimensionGUID
+        TransactionFieldUid = SalesGridCols.UidTransactionField
+        LineNumber = SalesGridCols.DALineNo
+        FromGRV = SalesGridCols.BitFromGRV
+        GRV_DocNum = SalesGridCols.StrGRVDocNum
+        ContianerItemUid = SalesGridCols.ContainerItemGuid
+    End Enum
+
+    Private Enum SalesColumnNo
+        Part_Number = SalesGridCols.Number
+        Product_Description = SalesGridCols.Description
+        Warehouse = SalesGridCols.Location
+        Qty = SalesGridCols.Qty
+        Purchase_Order_Number = SalesGridCols.Number
+        Unit_Price = SalesGridCols.Price
+        Discount_Percent = SalesGridCols.Discount
+        Tax_Code = SalesGridCols.TaxCode
+        Tax_Rate = SalesGridCols.Tax
+        Prod_Job_Service = SalesGridCols.Type
+        Free_Hand = SalesGridCols.AllowChgPrice
+        Unit_Cost = SalesGridCols.Cost
+        Sales_Person = SalesGridCols.SalesPerson
+    End Enum
+
+    Private Enum PL_FlexColumns
+        PartNumber = SalesGridCols.Number
+        PriceEaInc = SalesGridCols.Price
+        Code = SalesGridCols.TaxCode
+        LineTaxAmount = SalesGridCols.Tax
+        LineTotalExc = SalesGridCols.Amount
+        TaxObject = SalesGridCols.TaxOject
+        TaxAmount = SalesGridCols.MinTaxAmount
+    End Enum
+
+    Private Enum GridProp
+        strPartNumber = SalesGridCols.Number
+        decMgnPerc = SalesGridCols.Margin
+        decTypeRef = SalesGridCols.Type
+        decPussLossPercTndExclAmnt = SalesGridCols.Cost
+    End Enum
+
+    Private Enum mCols
+        Id = SalesGridCols.Col0
+        PartNumber = SalesGridCols.Number
+        IssueLocation = SalesGridCols.Location
+        Qty = SalesGridCols.Qty
+        BinCode = SalesGridCols.BinCode
+        AssignStatus = SalesGridCols.InventorySerialNumber
+        AssignedQty = SalesGridCols.StockQty
+        Assigned = SalesGridCols.SerialDimentionFlag
+        RowId = SalesGridCols.RowId
+        BinId = SalesGridCols.BinId
+        CreditedLocation = SalesGridCols.OldLocation
+        CreditedBinCode = SalesGridCols.BinLocation
+        BinAllocate = SalesGridCols.bitAutobuild
+    End Enum
+
+    ' The columns of the item cost query in frmSales.50 (0 standard cost, 1 the GP calculation
+    ' cost, 2 and 3 the auto-build flags, then the auto-build component costs).
+    Private Enum mSalesGridPropGPCalcIndex
+        decAutoBuildLRC = 4
+        decAutoBuildSC = 5
+        decAutoBuildMALocDef = 6
+        decAutoBuildMALocation = 7
+        decAutoBuildMAMain = 8
+    End Enum
+End Class
+End Namespace
