@@ -102,6 +102,18 @@ namespace Palladium.DAL
         /// <summary>The stock-transaction packing line the lot came in on (the serial/lot grid's column 17).</summary>
         [DataMember(IsRequired = false)]
         public long lngInvStockTransPackingLineId { get; set; }
+
+        /// <summary>Whether the user may use this bin (IsAllowEditing), as the sales form reads it.</summary>
+        public bool? HasAccess { get { return IsAllowEditing; } }
+
+        /// <summary>The sales form's name for the location (strLocName).</summary>
+        public string strWarehouseCode { get { return strLocName; } set { strLocName = value; } }
+
+        /// <summary>The sales form's name for the bin code (strBinCode).</summary>
+        public string strBinEntryNumber { get { return strBinCode; } set { strBinCode = value; } }
+
+        /// <summary>The sales form's name for the bin id (lngBinId).</summary>
+        public long lngBinNo { get { return lngBinId; } set { lngBinId = value; } }
     }
 
     /// <summary>

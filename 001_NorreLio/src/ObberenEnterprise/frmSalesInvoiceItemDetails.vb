@@ -28,7 +28,7 @@ Public Class frmSalesInvoiceItemDetails
             Me.strShipTo = ShipTo
 
             ' Any type other than SalesInvoice gets the order title.
-            If Me.TransactionType = frmSales.SalesType.SalesInvoice Then
+            If Me.TransactionType = frmSales.SalesType.Invoice Then
                 Me.Text = "Sales Invoice Courier Details"
             Else
                 Me.Text = "Sales Order Courier Details"
@@ -132,7 +132,7 @@ Public Class frmSalesInvoiceItemDetails
                 Dim intCount As Integer = 0
                 Dim strSQL As String = ""
                 Dim strSQL2 As String = ""
-                If TransactionType = frmSales.SalesType.SalesInvoice Then
+                If TransactionType = frmSales.SalesType.Invoice Then
                     strSQL = "SELECT * FROM tblInvoiceDocParcels WHERE strInvDocID = @strInvDocID"
                     strSQL2 = "SELECT * FROM tblInvoiceDocParcelsDimensions WHERE strInvDocID = @strInvDocID"
                 ElseIf TransactionType = frmSales.SalesType.SalesOrder Then

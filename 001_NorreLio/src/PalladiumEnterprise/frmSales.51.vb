@@ -39,7 +39,7 @@ Partial Public Class frmSales
             If CInt(flxSales(row, mCols.Assigned)) = 1 Then
                 If String.IsNullOrEmpty(strCRBinCode) Then
                     If PL_BinAllow Then
-                        If TransactionType = SalesType.SalesInvoice Then
+                        If TransactionType = SalesType.Invoice Then
                             ' Sales invoices try, in order: an accessible bin in the issue
                             ' location with stock above zero, then any accessible bin there, then
                             ' the sole accessible bin when exactly one exists.
@@ -120,7 +120,7 @@ Partial Public Class frmSales
                 ElseIf strIssueLocation <> CStr(flxSales(row, mCols.CreditedLocation)) Then
                     AdjustPreviousLocationQty(row)
                     If PL_BinAllow Then
-                        If TransactionType = SalesType.SalesInvoice Then
+                        If TransactionType = SalesType.Invoice Then
                             ' Here the search looks for the previously credited bin code among
                             ' accessible bins, not for the issue location.
                             intGrantedAccLocId = listInvBinExt.FindIndex(Function(b) b.HasAccess.HasValue AndAlso b.HasAccess.Value = True AndAlso
@@ -285,7 +285,7 @@ Partial Public Class frmSales
     Private Sub UpdateBinQtyAssignList(row As Integer, strPartNumber As String, strBinCode As String, decQty As Decimal, lngBinId As Long, Optional blnLoadingDA As Boolean = False)
         ' Only sales invoices and credit notes book quantities. Any other TransactionType leaves
         ' both lists unchanged.
-        If TransactionType = SalesType.SalesInvoice Then
+        If TransactionType = SalesType.Invoice Then
             UpdateBinQtyAssignListForSalesInvoice(row, strPartNumber, strBinCode, decQty, lngBinId, blnLoadingDA)
         ElseIf TransactionType = SalesType.CreditNote Then
             ' Credit notes flip the sign before booking the quantity. A grid Qty of -5 reaches
