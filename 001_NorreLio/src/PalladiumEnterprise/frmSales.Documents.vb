@@ -1,3 +1,6 @@
+Imports NorreLio.Palladium.Common.Tax
+Imports NorreLio.Palladium.Common.Settings
+
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
 
@@ -66,5 +69,255 @@ Partial Public Class frmSales
         End If
         Return "RC-" & strSuf & lngNextRCNumber
     End Function
+    ''' <summary>
+    ''' Records the invoice or credit note on the form in one transaction: its number (the next
+    ''' from tblLastIDs, which moves on, unless the document keeps strCurrentDocNumber or a
+    ''' reserved number), the header (tblInvoiceDoc) and lines (tblInvoiceDocDT) from the form and
+    ''' the item grid, each line's stock and cost through clInvEntry (Sales: stock out for an
+    ''' invoice, back in for a credit note's negative quantities), the journal through clGLEntry
+    ''' (each line's revenue, cost of sales and stock accounts as clInvEntry gives them, each tax
+    ''' line's linked account for its tax, the customer's receivable account for the balance), the
+    ''' stock tracking rows on that journal, and the customer's transaction with its balance. On
+    ''' success the form shows the document as posted (blnPosted); on a failure nothing is written
+    ''' and the error is shown.
+    ''' </summary>
+    Private Sub ProcessInvoice(ByVal strCurrentDocNumber As String)
+        Dim blnCredit As Boolean = (TransactionType = SalesType.CreditNote)
+        Dim Trans As SqlClient.SqlTransaction = Nothing
+        Try
+            If Len(txtCustNumber.Text) = 0 Then Throw New InvalidUserOperationException("Select a customer before recording.")
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Trans = cn.BeginTransaction()
+
+            'Number
+            Dim strDocNumber As String
+            If Len(strCurrentDocNumber) > 0 Then
+                strDocNumber = strCurrentDocNumber
+            ElseIf blnFixDocNumber Then
+                strDocNumber = txtDocNumber.Text
+                Dim cmdReserved As New SqlClient.SqlCommand("DELETE FROM tblInvoiceDoc WHERE strInvDocID = @SQDoc AND bitReserved = 1", cn, Trans)
+                cmdReserved.Parameters.AddWithValue("@SQDoc", strDocNumber)
+                cmdReserved.ExecuteNonQuery()
+            Else
+                Dim strColumn As String = If(blnCredit, "lngCNNumber", "lngInvNumber")
+                Dim lngNumber As Long = CLng(New SqlClient.SqlCommand("SELECT ISNULL(MAX(" & strColumn & "), 0) + 1 FROM tblLastIDs", cn, Trans).ExecuteScalar())
+                If blnCredit Then lngNextCNNumber = lngNumber Else lngNextInvoiceNumber = lngNumber
+                strDocNumber = GetNextDocNumber(0)
+                Dim cmdLastID As New SqlClient.SqlCommand("UPDATE tblLastIDs SET " & strColumn & " = @SQNumber", cn, Trans)
+                cmdLastID.Parameters.AddWithValue("@SQNumber", lngNumber)
+                If cmdLastID.ExecuteNonQuery() = 0 Then
+                    cmdLastID.CommandText = "INSERT INTO tblLastIDs (" & strColumn & ") VALUES (@SQNumber)"
+                    cmdLastID.ExecuteNonQuery()
+                End If
+            End If
+            txtDocNumber.Text = strDocNumber
+
+            Dim intDept As Integer = 0
+            If PL_DepartmentsEnabled AndAlso Len(cboDepartment.Text) >= 4 AndAlso IsNumeric(Mid(cboDepartment.Text, 1, 4)) Then intDept = CInt(Mid(cboDepartment.Text, 1, 4))
+            ' The customer is foreign only when multicurrency is on and its currency is not the home one.
+            Dim blnIsForeign As Boolean = PL_MulticurrencyEnabled AndAlso StrComp(strCustCurrencyCode, PL_HomeCurrencyCode, CompareMethod.Text) <> 0
+            Dim strCurrency As String = If(blnIsForeign, strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode)
+            Dim decRate As Decimal = If(blnIsForeign, nudExchange.Value, 1D)
+
+            'Header
+            Dim cmdHead As New SqlClient.SqlCommand("INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, " &
+                "decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, strSalesName, strAddInfo, bitReserved, strCurrency, bitIsForeign, " &
+                "decSubTotalF, decVATF, decTotalF, decExchange, strTerm, intDept, strField1, strField2, strField3, strField4, strField5, strField6, strField7, strField8, strField9, strField10, strField11, strField12, " &
+                "dteField13, dteField14, decDiscPerc, decDiscAmt, decDiscAmtF, strCNReasonCode, bitBookmark) VALUES (@SQDoc, 0, GETDATE(), @SQDate, @SQReq, @SQUser, @SQCust, @SQSoldTo, @SQShipTo, @SQRef, " &
+                "@SQSub, @SQVAT, @SQTotal, @SQFromSO, @SQOrd, 0, @SQNotes, 0, 0, @SQSales, @SQAddInfo, 0, @SQCurrency, @SQForeign, " &
+                "@SQSubF, @SQVATF, @SQTotalF, @SQExchange, @SQTerm, @SQDept, @SQF1, @SQF2, @SQF3, @SQF4, @SQF5, @SQF6, @SQF7, @SQF8, @SQF9, @SQF10, @SQF11, @SQF12, " &
+                "@SQF13, @SQF14, @SQDiscPerc, @SQDiscAmt, @SQDiscAmtF, @SQCNReason, @SQBookmark)", cn, Trans)
+            With cmdHead.Parameters
+                .AddWithValue("@SQDoc", strDocNumber)
+                .AddWithValue("@SQDate", dtpDocDate.Value)
+                .AddWithValue("@SQReq", dtpReqDate.Value)
+                .AddWithValue("@SQUser", PL_oCurrentUser.UserName)
+                .AddWithValue("@SQCust", txtCustNumber.Text)
+                .AddWithValue("@SQSoldTo", txtCustomerInfo.Text)
+                .AddWithValue("@SQShipTo", txtShipTo.Text)
+                .AddWithValue("@SQRef", txtReference.Text)
+                .AddWithValue("@SQSub", Math.Round(nudSubTotal.Value * decRate, 2))
+                .AddWithValue("@SQVAT", Math.Round(nudVAT.Value * decRate, 2))
+                .AddWithValue("@SQTotal", Math.Round(nudTotal.Value * decRate, 2))
+                .AddWithValue("@SQFromSO", blnSoToInvoice)
+                .AddWithValue("@SQOrd", If(blnSoToInvoice, CObj(strExistingSoNumber), DBNull.Value))
+                .AddWithValue("@SQNotes", txtNotes.Text)
+                .AddWithValue("@SQSales", If(cboSalesPerson.SelectedItem Is Nothing, "", CStr(cboSalesPerson.SelectedItem)))
+                .AddWithValue("@SQAddInfo", txtAddInfo.Text)
+                .AddWithValue("@SQCurrency", strCurrency)
+                .AddWithValue("@SQForeign", blnIsForeign)
+                .AddWithValue("@SQSubF", If(blnIsForeign, nudSubTotal.Value, 0D))
+                .AddWithValue("@SQVATF", If(blnIsForeign, nudVAT.Value, 0D))
+                .AddWithValue("@SQTotalF", If(blnIsForeign, nudTotal.Value, 0D))
+                .AddWithValue("@SQExchange", decRate)
+                .AddWithValue("@SQTerm", cboTerms.Text)
+                .AddWithValue("@SQDept", intDept)
+                Dim cboFields() As ComboBox = {cboField1, cboField2, cboField3, cboField4, cboField5, cboField6, cboField7, cboField8, cboField9, cboField10, cboField11, cboField12}
+                For i As Integer = 0 To 11
+                    .AddWithValue("@SQF" & (i + 1), cboFields(i).Text)
+                Next
+                .AddWithValue("@SQF13", dtpField13.Value)
+                .AddWithValue("@SQF14", dtpField14.Value)
+                .AddWithValue("@SQDiscPerc", nudDiscountPerc.Value)
+                .AddWithValue("@SQDiscAmt", Math.Round(nudDiscount.Value * decRate, 2))
+                .AddWithValue("@SQDiscAmtF", If(blnIsForeign, nudDiscount.Value, 0D))
+                .AddWithValue("@SQCNReason", If(blnCredit, CObj(cboCNReason.Text), DBNull.Value))
+                .AddWithValue("@SQBookmark", chkBookmark.Checked)
+            End With
+            cmdHead.ExecuteNonQuery()
+
+            'Lines, stock and the journal
+            Dim oInvEntries As New clInvEntry(Trans, clInvEntry.InvEntryType.Sales, dtpDocDate.Value, If(blnCredit, clInvEntry.eTIMSStockType.Credit, clInvEntry.eTIMSStockType.Sales))
+            Dim oJournal As New clGLEntry(Trans, dtpDocDate.Value, strCurrency, decRate, False)
+            With oJournal
+                .CallingModule = clGLEntry.JournalModule.aecjm_CustomersAndSales
+                .EntryType = clGLEntry.JournalEntryType.aecjet_SalesInvoices
+                .BankReconType = clGLEntry.BankReconTransModuleTypes.Customer
+                .BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Sales
+                .PayType = clGLEntry.JournalEntryPayType.Unclassifed
+                .CustVendGenInvID = txtCustNumber.Text
+                .Comment = txtCustNumber.Text & " - " & If(blnCredit, "Credit Note", "Invoice")
+                .Source = strDocNumber
+            End With
+            Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblInvoiceDocDT (strPartNumber, strInvDocID, intLineNo, bitDiscountTax, strPartExtendedDesc, decStockQty, strLocation, strPartDesc, decLineTotInc, strTaxCode, " &
+                "bitDelCost, decQty, decLineTotExc, decCOGS, intType, strSalesName, decLineTaxAmt, strCurrency, decPriceEaExc, strUnit, decPriceEaInc, decLineDiscAmt, bitIsForeign, " &
+                "decPriceEaExcF, decLineDiscAmtF, decLineTaxAmtF, decTotIncTaxF, strInvField1, strInvField2, strInvField3, strInvField4, strInvField5, strInvField6, " &
+                "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, decLineTotExcF) " &
+                "VALUES (@SQPart, @SQDoc, @SQLine, 0, @SQExtDesc, @SQStockQty, @SQLoc, @SQDesc, @SQTotInc, @SQTaxCode, 0, @SQQty, @SQTotExc, 0, @SQType, @SQSales, @SQTax, @SQCurrency, @SQPriceExc, @SQUnit, @SQPriceInc, @SQDiscAmt, @SQForeign, " &
+                "@SQPriceExcF, @SQDiscAmtF, @SQTaxF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, @SQTotExcF)", cn, Trans)
+            Dim dicTax As New Dictionary(Of String, Decimal)
+            Dim intLine As Integer = 0
+            For r As Integer = 1 To flxSales.Rows.Count - 1
+                If Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For
+                intLine += 1
+                Dim decQty As Decimal = CDec(Val(flxSales(r, COL_QTY)))
+                Dim decTotInc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
+                Dim decTax As Decimal = CDec(Val(flxSales(r, COL_TAX_AMT)))
+                Dim decTotExc As Decimal = decTotInc - decTax
+                Dim decStockQty As Decimal = If(IsNumeric(flxSales(r, COL_DOC_QTY)), CDec(flxSales(r, COL_DOC_QTY)), decQty)
+                cmdLine.Parameters.Clear()
+                With cmdLine.Parameters
+                    .AddWithValue("@SQPart", CStr(flxSales(r, COL_PARTNO)))
+                    .AddWithValue("@SQDoc", strDocNumber)
+                    .AddWithValue("@SQLine", intLine)
+                    .AddWithValue("@SQExtDesc", CStr(flxSales(r, SalesGridCols.ExtendedDescription)))
+                    .AddWithValue("@SQStockQty", decStockQty)
+                    .AddWithValue("@SQLoc", CStr(flxSales(r, COL_STORAGE_BIN)))
+                    .AddWithValue("@SQDesc", CStr(flxSales(r, COL_DESC)))
+                    .AddWithValue("@SQTotInc", Math.Round(decTotInc * decRate, 2))
+                    .AddWithValue("@SQTaxCode", CStr(flxSales(r, COL_TAX_CODE)))
+                    .AddWithValue("@SQQty", decQty)
+                    .AddWithValue("@SQTotExc", Math.Round(decTotExc * decRate, 2))
+                    .AddWithValue("@SQType", CInt(Val(flxSales(r, COL_TYPE))))
+                    .AddWithValue("@SQSales", CStr(flxSales(r, COL_SALES_PERSON)))
+                    .AddWithValue("@SQTax", Math.Round(decTax * decRate, 2))
+                    .AddWithValue("@SQCurrency", strCurrency)
+                    .AddWithValue("@SQPriceExc", If(decQty = 0, 0D, Math.Round(decTotExc * decRate / decQty, 4)))
+                    .AddWithValue("@SQUnit", CStr(flxSales(r, COL_UNIT)))
+                    .AddWithValue("@SQPriceInc", Math.Round(CDec(Val(flxSales(r, COL_SEL_PRICE))) * decRate, 4))
+                    .AddWithValue("@SQDiscAmt", Math.Round(CDec(Val(flxSales(r, COL_DISC_PERC_BACKUP))) * decRate, 2))
+                    .AddWithValue("@SQForeign", blnIsForeign)
+                    .AddWithValue("@SQPriceExcF", If(blnIsForeign AndAlso decQty <> 0, Math.Round(decTotExc / decQty, 4), 0D))
+                    .AddWithValue("@SQDiscAmtF", If(blnIsForeign, CDec(Val(flxSales(r, COL_DISC_PERC_BACKUP))), 0D))
+                    .AddWithValue("@SQTaxF", If(blnIsForeign, decTax, 0D))
+                    .AddWithValue("@SQTotIncF", If(blnIsForeign, decTotInc, 0D))
+                    For i As Integer = 1 To 6
+                        .AddWithValue("@SQI" & i, CStr(flxSales(r, SalesGridCols.Inv1 + i - 1)))
+                    Next
+                    For i As Integer = 1 To 12
+                        .AddWithValue("@SQL" & i, CStr(flxSales(r, SalesGridCols.Line1 + i - 1)))
+                    Next
+                    .AddWithValue("@SQTotExcF", If(blnIsForeign, decTotExc, 0D))
+                End With
+                cmdLine.ExecuteNonQuery()
+
+                oInvEntries.Add(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), decStockQty, intLine, False, 0, 0, Math.Round(decTotExc * decRate, 2))
+
+                'Tax by its linked account
+                Dim oTaxLine As clTaxLine = TryCast(flxSales(r, COL_TAX_LINE), clTaxLine)
+                If oTaxLine IsNot Nothing AndAlso Not oTaxLine.LineNotValid Then
+                    For i As Integer = 0 To oTaxLine.Count - 1
+                        Dim strAccount As String = oTaxLine.DetailLine(i).LinkedAccount
+                        If String.IsNullOrEmpty(strAccount) OrElse oTaxLine.DetailLine(i).ReturnTaxAmount = 0 Then Continue For
+                        dicTax(strAccount) = If(dicTax.ContainsKey(strAccount), dicTax(strAccount), 0D) + Math.Round(oTaxLine.DetailLine(i).ReturnTaxAmount * decRate, 2)
+                    Next
+                End If
+            Next
+            If intLine = 0 Then Throw New InvalidUserOperationException("The document has no lines to record.")
+
+            oInvEntries.uCommitJournal(False, False)
+            Dim decCredits As Decimal = 0
+            For i As Integer = 0 To oInvEntries.EntriesCount - 1
+                With oInvEntries(i)
+                    If .AmountRevenue <> 0 Then oJournal.AddEntry(.RevenueAccount, Math.Abs(.AmountRevenue), .AmountRevenueIsCredit, strDocNumber, intDept) : decCredits += If(.AmountRevenueIsCredit, 1, -1) * Math.Abs(.AmountRevenue)
+                    If .AmountExp <> 0 Then oJournal.AddEntry(.ExpenseAccount, Math.Abs(.AmountExp), .AmountExpIsCredit, strDocNumber, intDept) : decCredits += If(.AmountExpIsCredit, 1, -1) * Math.Abs(.AmountExp)
+                    If .AmountVariance <> 0 Then oJournal.AddEntry(.VarianceAccount, Math.Abs(.AmountVariance), .AmountVarianceIsCredit, strDocNumber, intDept) : decCredits += If(.AmountVarianceIsCredit, 1, -1) * Math.Abs(.AmountVariance)
+                    If PL_NonIntegratedStock = False AndAlso .AmountAsset <> 0 Then oJournal.AddEntry(.AssetAccount, Math.Abs(.AmountAsset), .AmountAssetIsCredit, strDocNumber, intDept) : decCredits += If(.AmountAssetIsCredit, 1, -1) * Math.Abs(.AmountAsset)
+                End With
+            Next
+            For Each kvp As KeyValuePair(Of String, Decimal) In dicTax
+                ' Tax is a credit on an invoice; a credit note's negative tax is a debit.
+                oJournal.AddEntry(kvp.Key, Math.Abs(kvp.Value), kvp.Value > 0, strDocNumber, intDept)
+                decCredits += kvp.Value
+            Next
+            ' The receivable takes what balances the journal: a debit of the total on an invoice, a
+            ' credit on a credit note.
+            Dim strARAccount As String = oJournal.GetARAccount(txtCustNumber.Text, cn, Trans)
+            If String.IsNullOrWhiteSpace(strARAccount) Then strARAccount = oJournal.LinkedAccounts.AR
+            If decCredits <> 0 Then oJournal.AddEntry(strARAccount, Math.Abs(decCredits), decCredits < 0, strDocNumber, intDept, If(blnIsForeign, Math.Abs(nudTotal.Value), 0D))
+            oJournal.uCommit(False, False, False, 0)
+            Dim lngJourID As Long = oJournal.RETURNTransJournalNumber
+            oInvEntries.uCommitInvTrans(lngJourID, mEnums.PL_InvTrackingModuleTypes.Sale, strDocNumber, oJournal.Comment)
+
+            Dim cmdJour As New SqlClient.SqlCommand("UPDATE tblInvoiceDoc SET lngJourID = @SQJour, lngInvTrackID = @SQTrack WHERE strInvDocID = @SQDoc", cn, Trans)
+            cmdJour.Parameters.AddWithValue("@SQJour", lngJourID)
+            cmdJour.Parameters.AddWithValue("@SQTrack", oInvEntries.InvTrackingID)
+            cmdJour.Parameters.AddWithValue("@SQDoc", strDocNumber)
+            cmdJour.ExecuteNonQuery()
+
+            'The customer's transaction and balance
+            Dim lngCustTrans As Long = CLng(New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngCustTrID), 0) + 1 FROM tblCustTrans", cn, Trans).ExecuteScalar())
+            Dim intNetDue As Integer = 0, intSettleDays As Integer = 0, decSettlePct As Decimal = 0
+            Dim NetCalcBy As mEntEnums.PL_TermsNetCalculatedFrom = 0, SettleCalcBy As mEntEnums.PL_TermsSettleCalculatedFrom = 0
+            Dim StatementCalcBy As mEntEnums.PL_TermsStatementDateIs = 0, TermType As mEntEnums.PL_TermType = 0, CalNetCalcBy As mEntEnums.PL_TermsCalNetCalculatedBy = 0
+            Dim cmdTerms As New SqlClient.SqlCommand("SELECT ISNULL(intNetDue,0), ISNULL(intNetCalcBy,0), ISNULL(decSettleDisc,0), ISNULL(intSettleDays,0), ISNULL(intSettleCalcBy,0), ISNULL(intStatCalculated,0), ISNULL(intTermType,0), ISNULL(intCalCalcBy,0) FROM tblTerms WHERE strTerm = @SQTerm", cn, Trans)
+            cmdTerms.Parameters.AddWithValue("@SQTerm", cboTerms.Text)
+            Using dr As SqlClient.SqlDataReader = cmdTerms.ExecuteReader()
+                If dr.Read() Then
+                    intNetDue = CInt(dr(0)) : NetCalcBy = CInt(dr(1)) : decSettlePct = CDec(dr(2)) / 100D : intSettleDays = CInt(dr(3))
+                    SettleCalcBy = CInt(dr(4)) : StatementCalcBy = CInt(dr(5)) : TermType = CInt(dr(6)) : CalNetCalcBy = CInt(dr(7))
+                End If
+            End Using
+            WriteToTblCustTrans(cn, Trans, lngCustTrans, blnIsForeign, CalNetCalcBy, decSettlePct, intNetDue, intSettleDays, NetCalcBy, SettleCalcBy, StatementCalcBy, TermType)
+            If blnCredit Then
+                Dim cmdType As New SqlClient.SqlCommand("UPDATE tblCustTrans SET intTransType = @SQType WHERE lngCustTrID = @SQID", cn, Trans)
+                cmdType.Parameters.AddWithValue("@SQType", CInt(mEnums.PL_CustTransType.CRNOTE))
+                cmdType.Parameters.AddWithValue("@SQID", lngCustTrans)
+                cmdType.ExecuteNonQuery()
+            End If
+            WriteToTblCustTransDT(cn, Trans, lngCustTrans, blnIsForeign)
+            Dim cmdBalance As New SqlClient.SqlCommand("UPDATE tblCustomers SET decBalDue = (SELECT ISNULL(SUM(tblCustTransDT.decAmount),0) FROM tblCustTrans INNER JOIN tblCustTransDT ON tblCustTrans.lngCustTrID = tblCustTransDT.lngCustTrID " &
+                "WHERE tblCustTrans.strCustName = tblCustomers.strCustName AND tblCustTransDT.bitReversed = 0), " &
+                "decYTDPurch = (SELECT ISNULL(SUM(decTotal),0) FROM tblInvoiceDoc WHERE strCustName = tblCustomers.strCustName AND bitHistoryTrans = 0 AND dteJournalDate >= @SQCurrentYrStarts), dteUpdated = GETDATE() WHERE strCustName = @SQCustName", cn, Trans)
+            cmdBalance.Parameters.AddWithValue("@SQCustName", txtCustNumber.Text)
+            cmdBalance.Parameters.AddWithValue("@SQCurrentYrStarts", mSysVariables.dteCurrentYearBegan)
+            cmdBalance.ExecuteNonQuery()
+
+            Trans.Commit()
+            blnPosted = True
+        Catch ex As Exception
+            Try
+                If Trans IsNot Nothing Then Trans.Rollback()
+            Catch
+            End Try
+            blnPosted = False
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Sub
 End Class
 End Namespace
