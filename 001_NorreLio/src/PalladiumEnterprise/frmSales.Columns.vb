@@ -25,8 +25,8 @@ Partial Public Class frmSales
     Private Const COL_USER_DEFINED_4 As Integer = SalesGridCols.Inv4
     Private Const COL_USER_DEFINED_5 As Integer = SalesGridCols.Inv5
     Private Const COL_USER_DEFINED_6 As Integer = SalesGridCols.Inv6
-    Private Const COL_DISC_PERC_BACKUP As Integer = SalesGridCols.DiscountInvisible
-    Private Const COL_DISC_AMT As Integer = SalesGridCols.DiscountTax
+    Private Const COL_DISC_PERC_BACKUP As Integer = SalesGridCols.OrigDiscount
+    Private Const COL_DISC_AMT As Integer = SalesGridCols.DiscountInvisible
     Private Const COL_DOC_QTY As Integer = SalesGridCols.StockQty
     Private Const COL_UNIT_BACKUP As Integer = SalesGridCols.StockUnit
     Private Const COL_INV_QTY As Integer = SalesGridCols.OrigSOQtyStock

@@ -215,10 +215,10 @@ Partial Public Class frmSales
                     .AddWithValue("@SQPriceExc", If(decQty = 0, 0D, Math.Round(decTotExc * decRate / decQty, 4)))
                     .AddWithValue("@SQUnit", CStr(flxSales(r, COL_UNIT)))
                     .AddWithValue("@SQPriceInc", Math.Round(CDec(Val(flxSales(r, COL_SEL_PRICE))) * decRate, 4))
-                    .AddWithValue("@SQDiscAmt", Math.Round(CDec(Val(flxSales(r, COL_DISC_PERC_BACKUP))) * decRate, 2))
+                    .AddWithValue("@SQDiscAmt", Math.Round(CDec(Val(flxSales(r, COL_DISC_AMT))) * decRate, 2))
                     .AddWithValue("@SQForeign", blnIsForeign)
                     .AddWithValue("@SQPriceExcF", If(blnIsForeign AndAlso decQty <> 0, Math.Round(decTotExc / decQty, 4), 0D))
-                    .AddWithValue("@SQDiscAmtF", If(blnIsForeign, CDec(Val(flxSales(r, COL_DISC_PERC_BACKUP))), 0D))
+                    .AddWithValue("@SQDiscAmtF", If(blnIsForeign, CDec(Val(flxSales(r, COL_DISC_AMT))), 0D))
                     .AddWithValue("@SQTaxF", If(blnIsForeign, decTax, 0D))
                     .AddWithValue("@SQTotIncF", If(blnIsForeign, decTotInc, 0D))
                     For i As Integer = 1 To 6
@@ -319,5 +319,150 @@ Partial Public Class frmSales
             End Try
         End Try
     End Sub
+    ''' <summary>
+    ''' Shows a recorded invoice or credit note (tblInvoiceDoc and its lines) on the form, as
+    ''' ProcessInvoice wrote it: the header, the totals, and one grid row per line with its tax
+    ''' line rebuilt from the tax code (the line table keeps no tax object). The document is shown
+    ''' as posted. An unknown number shows an error and clears the form.
+    ''' </summary>
+    Friend Sub LoadInv(ByVal DocNumber As String)
+        LoadRecordedDocument(DocNumber, "tblInvoiceDoc", "tblInvoiceDocDT", "strInvDocID")
+    End Sub
+
+    ''' <summary>
+    ''' Shows a recorded sales order, quote or credit request (tblOrderDoc and its lines) on the
+    ''' form, the same way LoadInv shows an invoice; the lines' open quantity and stock columns
+    ''' come from the order lines.
+    ''' </summary>
+    Friend Sub LoadDocument(ByVal DocNumber As String)
+        LoadRecordedDocument(DocNumber, "tblOrderDoc", "tblOrderDocDT", "strOrdDocID")
+    End Sub
+
+    Private Sub LoadRecordedDocument(ByVal DocNumber As String, ByVal strHeadTable As String, ByVal strLineTable As String, ByVal strKey As String)
+        blnLoadingOrConverting = True
+        blnDontCalcTotals = True
+        Dim blnLoaded As Boolean = False
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim blnFX As Boolean
+            Dim cmdHead As New SqlClient.SqlCommand("SELECT * FROM " & strHeadTable & " WHERE " & strKey & " = @SQDocNumber", cn)
+            cmdHead.Parameters.AddWithValue("@SQDocNumber", DocNumber)
+            Using drHead As SqlClient.SqlDataReader = cmdHead.ExecuteReader()
+                If Not drHead.Read() Then Throw New InvalidUserOperationException("Document " & DocNumber & " was not found.")
+                blnFX = CBool(If(IsDBNull(drHead("bitIsForeign")), False, drHead("bitIsForeign")))
+                ResetDateCombo()
+                txtDocNumber.Text = CStr(drHead(strKey))
+                txtCustNumber.Text = NullText(drHead("strCustName"))
+                dtpDocDate.Value = CDate(drHead("dteJournalDate"))
+                If Not IsDBNull(drHead("dteRequired")) Then
+                    If dtpReqDate.MaxDate < CDate(drHead("dteRequired")) Then dtpReqDate.MaxDate = CDate(drHead("dteRequired"))
+                    If dtpReqDate.MinDate > CDate(drHead("dteRequired")) Then dtpReqDate.MinDate = CDate(drHead("dteRequired"))
+                    dtpReqDate.Value = CDate(drHead("dteRequired"))
+                End If
+                txtCustomerInfo.Text = NullText(drHead("strSoldTo"))
+                txtShipTo.Text = NullText(drHead("strShipTo"))
+                txtReference.Text = NullText(drHead("strReference"))
+                txtNotes.Text = NullText(drHead("strNotes"))
+                txtAddInfo.Text = NullText(drHead("strAddInfo"))
+                cboTerms.SelectedIndex = cboTerms.FindStringExact(NullText(drHead("strTerm")))
+                cboSalesPerson.SelectedIndex = cboSalesPerson.FindStringExact(NullText(drHead("strSalesName")))
+                If Not IsDBNull(drHead("decExchange")) AndAlso CDec(drHead("decExchange")) > 0 Then nudExchange.Value = CDec(drHead("decExchange"))
+                Dim cboFields() As ComboBox = {cboField1, cboField2, cboField3, cboField4, cboField5, cboField6, cboField7, cboField8, cboField9, cboField10, cboField11, cboField12}
+                For i As Integer = 0 To 11
+                    cboFields(i).SelectedIndex = cboFields(i).FindStringExact(NullText(drHead("strField" & (i + 1))))
+                Next
+                If Not IsDBNull(drHead("dteField13")) Then dtpField13.Value = CDate(drHead("dteField13"))
+                If Not IsDBNull(drHead("dteField14")) Then dtpField14.Value = CDate(drHead("dteField14"))
+                nudDiscountPerc.Value = NullAmount(drHead("decDiscPerc"))
+                nudDiscount.Value = NullAmount(drHead(If(blnFX, "decDiscAmtF", "decDiscAmt")))
+                If Not IsDBNull(drHead("strCNReasonCode")) Then cboCNReason.SelectedIndex = cboCNReason.FindString(CStr(drHead("strCNReasonCode")))
+                chkBookmark.Checked = CBool(If(IsDBNull(drHead("bitBookmark")), False, drHead("bitBookmark")))
+                nudSubTotal.Value = NullAmount(drHead(If(blnFX, "decSubTotalF", "decSubTotal")))
+                nudVAT.Value = NullAmount(drHead(If(blnFX, "decVATF", "decVAT")))
+                nudTotal.Value = NullAmount(drHead(If(blnFX, "decTotalF", "decTotal")))
+            End Using
+
+            flxSales.Rows.Count = 1
+            Dim cmdLines As New SqlClient.SqlCommand("SELECT * FROM " & strLineTable & " WHERE " & strKey & " = @SQDocNumber ORDER BY intLineNo", cn)
+            cmdLines.Parameters.AddWithValue("@SQDocNumber", DocNumber)
+            Using drLines As SqlClient.SqlDataReader = cmdLines.ExecuteReader()
+                Dim lstColumns As New List(Of String)
+                For i As Integer = 0 To drLines.FieldCount - 1
+                    lstColumns.Add(drLines.GetName(i).ToLowerInvariant())
+                Next
+                Dim Field As Func(Of String, Object) = Function(strName As String) If(lstColumns.Contains(strName.ToLowerInvariant()), drLines(strName), DBNull.Value)
+                While drLines.Read()
+                    Dim Row As C1.Win.C1FlexGrid.Row = flxSales.Rows.Add()
+                    Row(SalesGridCols.Col0) = drLines("intLineNo")
+                    Row(COL_PARTNO) = NullText(Field("strPartNumber"))
+                    Row(COL_DESC) = NullText(Field("strPartDesc"))
+                    Row(COL_STORAGE_BIN) = NullText(Field("strLocation"))
+                    Row(SalesGridCols.OldLocation) = Row(COL_STORAGE_BIN)
+                    Row(COL_QTY) = NullAmount(Field("decQty"))
+                    Row(COL_UNIT) = NullText(Field("strUnit"))
+                    Row(COL_SEL_PRICE) = NullAmount(Field(If(blnFX, If(lstColumns.Contains("deceainctaxf"), "decEaIncTaxF", "decPriceEaExcF"), "decPriceEaInc")))
+                    Row(COL_SEL_PRICE_BACKUP) = Row(COL_SEL_PRICE)
+                    Row(COL_DISC_PERC) = NullAmount(Field("decLineDiscPerc"))
+                    Row(COL_DISC_PERC_BACKUP) = Row(COL_DISC_PERC)
+                    Row(COL_DISC_AMT) = NullAmount(Field(If(blnFX, "decLineDiscAmtF", "decLineDiscAmt")))
+                    Row(COL_TAX_CODE) = NullText(Field("strTaxCode"))
+                    Row(COL_TAX_AMT) = NullAmount(Field(If(blnFX, "decLineTaxAmtF", "decLineTaxAmt")))
+                    Row(COL_TOT_EXCL) = NullAmount(Field(If(blnFX, "decTotIncTaxF", "decLineTotInc")))
+                    Row(COL_TYPE) = CInt(NullAmount(Field("intType")))
+                    For i As Integer = 1 To 6
+                        Row(SalesGridCols.Inv1 + i - 1) = NullText(Field("strInvField" & i))
+                    Next
+                    For i As Integer = 1 To 12
+                        Row(SalesGridCols.Line1 + i - 1) = NullText(Field("strLineField" & i))
+                    Next
+                    Row(COL_DOC_QTY) = NullAmount(Field("decStockQty"))
+                    Row(COL_UNIT_BACKUP) = NullText(Field("strStockUnit"))
+                    Row(COL_QTY_BACKUP_SO) = NullAmount(Field("decQtyRemaining"))
+                    Row(COL_REMAINING_QTY) = NullAmount(Field("decStockQtyRemain"))
+                    Row(COL_SALES_PERSON) = NullText(Field("strSalesName"))
+                    Row(COL_SALES_PERSON_BACKUP) = Row(COL_SALES_PERSON)
+                    Row(SalesGridCols.ExtendedDescription) = NullText(Field("strPartExtendedDesc"))
+                End While
+            End Using
+
+            ' The tax line of each row, from its tax code and the item's exemptions.
+            oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn)
+            For r As Integer = 1 To flxSales.Rows.Count - 1
+                If oTaxCodes.TaxNotSetup OrElse Len(CStr(flxSales(r, COL_TAX_CODE))) = 0 Then Continue For
+                Dim oExemptions As New clTaxExemptions
+                Dim cmdEx As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
+                cmdEx.Parameters.AddWithValue("@SQPart", CStr(flxSales(r, COL_PARTNO)))
+                Using drEx As SqlClient.SqlDataReader = cmdEx.ExecuteReader()
+                    While drEx.Read()
+                        oExemptions.Add(CStr(drEx(0)))
+                    End While
+                End Using
+                Dim oTaxLine As New clTaxLine(oTaxCodes, oCustomerExemptions, oExemptions)
+                oTaxLine.InputTaxCode = CStr(flxSales(r, COL_TAX_CODE))
+                oTaxLine.InputLineAmount = CDec(flxSales(r, COL_TOT_EXCL))
+                flxSales(r, COL_TAX_LINE) = oTaxLine
+            Next
+            blnPosted = True
+            blnLoaded = True
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        Finally
+            blnLoadingOrConverting = False
+            blnDontCalcTotals = False
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+        If Not blnLoaded Then ClearForm(True)
+    End Sub
+
+    Private Shared Function NullText(ByVal Value As Object) As String
+        Return If(Value Is Nothing OrElse IsDBNull(Value), "", CStr(Value))
+    End Function
+
+    Private Shared Function NullAmount(ByVal Value As Object) As Decimal
+        Return If(Value Is Nothing OrElse IsDBNull(Value), 0D, CDec(Value))
+    End Function
 End Class
 End Namespace
