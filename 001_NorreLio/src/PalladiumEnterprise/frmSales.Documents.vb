@@ -464,5 +464,176 @@ Partial Public Class frmSales
     Private Shared Function NullAmount(ByVal Value As Object) As Decimal
         Return If(Value Is Nothing OrElse IsDBNull(Value), 0D, CDec(Value))
     End Function
+    ''' <summary>
+    ''' Records the sales order, quote or credit request on the form (tblOrderDoc and its lines,
+    ''' each line's whole quantity still open) in one transaction. A new document takes the next
+    ''' number of its kind from tblLastIDs, which moves on; strCurrentDocNumber names a recorded
+    ''' document that is saved again in place of its old lines. Orders and quotes post nothing to
+    ''' the ledger, stock or the customer's account: that happens when they become an invoice.
+    ''' Returns False when the document was recorded (a sales order can then get its pick tickets)
+    ''' and True when it was not; the error is shown.
+    ''' </summary>
+    Private Function ProcessDocument(Optional ByVal strCurrentDocNumber As String = "") As Boolean
+        Dim Trans As SqlClient.SqlTransaction = Nothing
+        Try
+            If Len(txtCustNumber.Text) = 0 Then Throw New InvalidUserOperationException("Select a customer before recording.")
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Trans = cn.BeginTransaction()
+
+            Dim strDocNumber As String
+            If Len(strCurrentDocNumber) > 0 Then
+                strDocNumber = strCurrentDocNumber
+                For Each strTable As String In {"tblOrderDocDT", "tblOrderDoc"}
+                    Dim cmdOld As New SqlClient.SqlCommand("DELETE FROM " & strTable & " WHERE strOrdDocID = @SQDoc", cn, Trans)
+                    cmdOld.Parameters.AddWithValue("@SQDoc", strDocNumber)
+                    cmdOld.ExecuteNonQuery()
+                Next
+            Else
+                Dim strColumn As String
+                Select Case TransactionType
+                    Case SalesType.Quote : strColumn = "lngQuoteNumber"
+                    Case SalesType.CreditRequest : strColumn = "lngCRNumber"
+                    Case Else : strColumn = "lngSONumber"
+                End Select
+                Dim lngNumber As Long = CLng(New SqlClient.SqlCommand("SELECT ISNULL(MAX(" & strColumn & "), 0) + 1 FROM tblLastIDs", cn, Trans).ExecuteScalar())
+                Select Case TransactionType
+                    Case SalesType.Quote : lngNextQuoteNumber = lngNumber
+                    Case SalesType.CreditRequest : lngNextCRNumber = lngNumber
+                    Case Else : lngNextSONumber = lngNumber
+                End Select
+                strDocNumber = GetNextDocNumber(0)
+                Dim cmdLastID As New SqlClient.SqlCommand("UPDATE tblLastIDs SET " & strColumn & " = @SQNumber", cn, Trans)
+                cmdLastID.Parameters.AddWithValue("@SQNumber", lngNumber)
+                If cmdLastID.ExecuteNonQuery() = 0 Then
+                    cmdLastID.CommandText = "INSERT INTO tblLastIDs (" & strColumn & ") VALUES (@SQNumber)"
+                    cmdLastID.ExecuteNonQuery()
+                End If
+            End If
+            txtDocNumber.Text = strDocNumber
+
+            Dim intDept As Integer = 0
+            If PL_DepartmentsEnabled AndAlso Len(cboDepartment.Text) >= 4 AndAlso IsNumeric(Mid(cboDepartment.Text, 1, 4)) Then intDept = CInt(Mid(cboDepartment.Text, 1, 4))
+            Dim blnIsForeign As Boolean = PL_MulticurrencyEnabled AndAlso StrComp(strCustCurrencyCode, PL_HomeCurrencyCode, CompareMethod.Text) <> 0
+            Dim strCurrency As String = If(blnIsForeign, strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode)
+            Dim decRate As Decimal = If(blnIsForeign, nudExchange.Value, 1D)
+
+            Dim cmdHead As New SqlClient.SqlCommand("INSERT INTO tblOrderDoc (strCustName, strOrdDocID, dteJournalDate, dteRequired, strReference, bitIsForeign, decTotal, strUserName, intDocType, bitCleared, decSubTotal, decTotalF, strCurrency, " &
+                "strSalesName, strTerm, intDept, decDiscPerc, strShipTo, intTransType, decVAT, decExchange, dteSystemDate, decVATF, strNotes, strAddInfo, strField1, strField2, strField3, strField4, strField5, strField6, " &
+                "strField7, strField8, strField9, strField10, strField11, strField12, dteField13, dteField14, bitBookmark, strCNReasonCode, strSoldTo, bitPrinted, bitEmailed, decSubTotalF, decDiscAmt, decDiscAmtF, bitIsRepair) " &
+                "VALUES (@SQCust, @SQDoc, @SQDate, @SQReq, @SQRef, @SQForeign, @SQTotal, @SQUser, @SQType, 0, @SQSub, @SQTotalF, @SQCurrency, @SQSales, @SQTerm, @SQDept, @SQDiscPerc, @SQShipTo, @SQType, @SQVAT, @SQExchange, GETDATE(), @SQVATF, " &
+                "@SQNotes, @SQAddInfo, @SQF1, @SQF2, @SQF3, @SQF4, @SQF5, @SQF6, @SQF7, @SQF8, @SQF9, @SQF10, @SQF11, @SQF12, @SQF13, @SQF14, @SQBookmark, @SQCNReason, @SQSoldTo, 0, 0, @SQSubF, @SQDiscAmt, @SQDiscAmtF, @SQRepair)", cn, Trans)
+            With cmdHead.Parameters
+                .AddWithValue("@SQCust", txtCustNumber.Text)
+                .AddWithValue("@SQDoc", strDocNumber)
+                .AddWithValue("@SQDate", dtpDocDate.Value)
+                .AddWithValue("@SQReq", dtpReqDate.Value)
+                .AddWithValue("@SQRef", txtReference.Text)
+                .AddWithValue("@SQForeign", blnIsForeign)
+                .AddWithValue("@SQTotal", Math.Round(nudTotal.Value * decRate, 2))
+                .AddWithValue("@SQUser", PL_oCurrentUser.UserName)
+                .AddWithValue("@SQType", CInt(TransactionType))
+                .AddWithValue("@SQSub", Math.Round(nudSubTotal.Value * decRate, 2))
+                .AddWithValue("@SQTotalF", If(blnIsForeign, nudTotal.Value, 0D))
+                .AddWithValue("@SQCurrency", strCurrency)
+                .AddWithValue("@SQSales", If(cboSalesPerson.SelectedItem Is Nothing, "", CStr(cboSalesPerson.SelectedItem)))
+                .AddWithValue("@SQTerm", cboTerms.Text)
+                .AddWithValue("@SQDept", intDept)
+                .AddWithValue("@SQDiscPerc", nudDiscountPerc.Value)
+                .AddWithValue("@SQShipTo", txtShipTo.Text)
+                .AddWithValue("@SQVAT", Math.Round(nudVAT.Value * decRate, 2))
+                .AddWithValue("@SQExchange", decRate)
+                .AddWithValue("@SQVATF", If(blnIsForeign, nudVAT.Value, 0D))
+                .AddWithValue("@SQNotes", txtNotes.Text)
+                .AddWithValue("@SQAddInfo", txtAddInfo.Text)
+                Dim cboFields() As ComboBox = {cboField1, cboField2, cboField3, cboField4, cboField5, cboField6, cboField7, cboField8, cboField9, cboField10, cboField11, cboField12}
+                For i As Integer = 0 To 11
+                    .AddWithValue("@SQF" & (i + 1), cboFields(i).Text)
+                Next
+                .AddWithValue("@SQF13", dtpField13.Value)
+                .AddWithValue("@SQF14", dtpField14.Value)
+                .AddWithValue("@SQBookmark", chkBookmark.Checked)
+                .AddWithValue("@SQCNReason", If(TransactionType = SalesType.CreditRequest, CObj(cboCNReason.Text), DBNull.Value))
+                .AddWithValue("@SQSoldTo", txtCustomerInfo.Text)
+                .AddWithValue("@SQSubF", If(blnIsForeign, nudSubTotal.Value, 0D))
+                .AddWithValue("@SQDiscAmt", Math.Round(nudDiscount.Value * decRate, 2))
+                .AddWithValue("@SQDiscAmtF", If(blnIsForeign, nudDiscount.Value, 0D))
+                .AddWithValue("@SQRepair", chkRepair.Checked)
+            End With
+            cmdHead.ExecuteNonQuery()
+
+            Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, decPriceEaExc, decLineTotExc, decLineTaxAmt, decPriceEaInc, decLineTotInc, strTaxCode, " &
+                "strCurrency, bitIsForeign, decPriceEaExcF, decLineTotExcF, decLineTaxAmtF, decEaIncTaxF, decTotIncTaxF, strInvField1, strInvField2, strInvField3, strInvField4, strInvField5, strInvField6, " &
+                "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, " &
+                "decLineDiscPerc, decLineDiscAmt, decLineDiscAmtF, bitDiscountTax, decStockQty, strStockUnit, decStockQtyRemain, strSalesName, strPartExtendedDesc, bitDelCost) " &
+                "VALUES (@SQDoc, @SQLine, @SQPart, @SQLoc, @SQDesc, @SQQty, @SQQty, @SQUnit, @SQType, @SQPriceExc, @SQTotExc, @SQTax, @SQPriceInc, @SQTotInc, @SQTaxCode, " &
+                "@SQCurrency, @SQForeign, @SQPriceExcF, @SQTotExcF, @SQTaxF, @SQPriceIncF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, " &
+                "@SQDiscPerc, @SQDiscAmt, @SQDiscAmtF, 0, @SQStockQty, @SQStockUnit, @SQStockQty, @SQSales, @SQExtDesc, 0)", cn, Trans)
+            Dim intLine As Integer = 0
+            For r As Integer = 1 To flxSales.Rows.Count - 1
+                If Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For
+                intLine += 1
+                Dim decQty As Decimal = CDec(Val(flxSales(r, COL_QTY)))
+                Dim decTotInc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
+                Dim decTax As Decimal = CDec(Val(flxSales(r, COL_TAX_AMT)))
+                Dim decTotExc As Decimal = decTotInc - decTax
+                Dim decPriceInc As Decimal = CDec(Val(flxSales(r, COL_SEL_PRICE)))
+                cmdLine.Parameters.Clear()
+                With cmdLine.Parameters
+                    .AddWithValue("@SQDoc", strDocNumber)
+                    .AddWithValue("@SQLine", intLine)
+                    .AddWithValue("@SQPart", CStr(flxSales(r, COL_PARTNO)))
+                    .AddWithValue("@SQLoc", CStr(flxSales(r, COL_STORAGE_BIN)))
+                    .AddWithValue("@SQDesc", CStr(flxSales(r, COL_DESC)))
+                    .AddWithValue("@SQQty", decQty)
+                    .AddWithValue("@SQUnit", CStr(flxSales(r, COL_UNIT)))
+                    .AddWithValue("@SQType", CInt(Val(flxSales(r, COL_TYPE))))
+                    .AddWithValue("@SQPriceExc", If(decQty = 0, 0D, Math.Round(decTotExc * decRate / decQty, 4)))
+                    .AddWithValue("@SQTotExc", Math.Round(decTotExc * decRate, 2))
+                    .AddWithValue("@SQTax", Math.Round(decTax * decRate, 2))
+                    .AddWithValue("@SQPriceInc", Math.Round(decPriceInc * decRate, 4))
+                    .AddWithValue("@SQTotInc", Math.Round(decTotInc * decRate, 2))
+                    .AddWithValue("@SQTaxCode", CStr(flxSales(r, COL_TAX_CODE)))
+                    .AddWithValue("@SQCurrency", strCurrency)
+                    .AddWithValue("@SQForeign", blnIsForeign)
+                    .AddWithValue("@SQPriceExcF", If(blnIsForeign AndAlso decQty <> 0, Math.Round(decTotExc / decQty, 4), 0D))
+                    .AddWithValue("@SQTotExcF", If(blnIsForeign, decTotExc, 0D))
+                    .AddWithValue("@SQTaxF", If(blnIsForeign, decTax, 0D))
+                    .AddWithValue("@SQPriceIncF", If(blnIsForeign, decPriceInc, 0D))
+                    .AddWithValue("@SQTotIncF", If(blnIsForeign, decTotInc, 0D))
+                    For i As Integer = 1 To 6
+                        .AddWithValue("@SQI" & i, CStr(flxSales(r, SalesGridCols.Inv1 + i - 1)))
+                    Next
+                    For i As Integer = 1 To 12
+                        .AddWithValue("@SQL" & i, CStr(flxSales(r, SalesGridCols.Line1 + i - 1)))
+                    Next
+                    .AddWithValue("@SQDiscPerc", CDec(Val(flxSales(r, COL_DISC_PERC))))
+                    .AddWithValue("@SQDiscAmt", Math.Round(CDec(Val(flxSales(r, COL_DISC_AMT))) * decRate, 2))
+                    .AddWithValue("@SQDiscAmtF", If(blnIsForeign, CDec(Val(flxSales(r, COL_DISC_AMT))), 0D))
+                    .AddWithValue("@SQStockQty", If(IsNumeric(flxSales(r, COL_DOC_QTY)), CDec(flxSales(r, COL_DOC_QTY)), decQty))
+                    .AddWithValue("@SQStockUnit", CStr(flxSales(r, COL_UNIT_BACKUP)))
+                    .AddWithValue("@SQSales", CStr(flxSales(r, COL_SALES_PERSON)))
+                    .AddWithValue("@SQExtDesc", CStr(flxSales(r, SalesGridCols.ExtendedDescription)))
+                End With
+                cmdLine.ExecuteNonQuery()
+            Next
+            If intLine = 0 Then Throw New InvalidUserOperationException("The document has no lines to record.")
+
+            Trans.Commit()
+            blnPosted = True
+            Return False
+        Catch ex As Exception
+            Try
+                If Trans IsNot Nothing Then Trans.Rollback()
+            Catch
+            End Try
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+            Return True
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Function
 End Class
 End Namespace
