@@ -1,0 +1,131 @@
+Imports System.Data.SqlClient
+
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class frmSales
+
+    ' Written after the same members of the sales quote form (frmSalesQuote), which this form's
+    ' pieces call the same way.
+
+    Private Sub LockDownAfterRecord()
+
+        ' Setting this flag means a later ClearForm skips the discard prompt.
+        blnPosted = True
+        cmdCustLookup.Enabled = False
+        cboDelLocations.Enabled = False
+
+        cboField1.Enabled = False
+        cboField2.Enabled = False
+        cboField3.Enabled = False
+        cboField4.Enabled = False
+        cboField5.Enabled = False
+        cboField6.Enabled = False
+        cboField7.Enabled = False
+        cboField8.Enabled = False
+        cboField9.Enabled = False
+        cboField10.Enabled = False
+        cboField11.Enabled = False
+        cboField12.Enabled = False
+
+        cboTerms.Enabled = False
+        cboDepartment.Enabled = False
+        nudExchange.Enabled = False
+        cmdExchange.Enabled = False
+        cboSalesPerson.Enabled = False
+        cboStatusType.Enabled = False
+        txtAddInfo.ReadOnly = True
+        txtShipTo.ReadOnly = True
+        txtCustomerInfo.ReadOnly = True
+
+        dtpDocDate.Enabled = False
+        dtpReqDate.Enabled = False
+        txtReference.ReadOnly = True
+
+        ' Editing and deleting rows are blocked so the recorded lines cannot change.
+        flxSales.AllowEditing = False
+        flxSales.AllowDelete = False
+        nudDiscountPerc.Enabled = False
+
+        txtNotes.ReadOnly = True
+
+        cboDelMethods.Enabled = False
+
+        ' This flag stays True until ClearForm sets it back to False.
+        blnDontCalcTotals = True
+
+        btnAdjust.Enabled = True
+        btnCRM.Enabled = True
+        btnRecord.Enabled = False
+        btnCheckContainers.Enabled = False
+        btnUpsellItem.Enabled = False
+
+        tsbHistory.Enabled = False
+
+
+    End Sub
+
+    Private Sub GetCustomerDescription()
+
+
+        ' An empty customer number skips the query and leaves strCustomerName unchanged.
+        If Len(txtCustNumber.Text) = 0 Then
+            Exit Sub
+        End If
+
+        Try
+
+
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim sqlCommand As New SqlCommand
+            Dim strSQL As String
+
+            Dim CustomerQueryValue As String
+
+            sqlCommand.Connection = cn
+
+
+            strSQL = "select strCustDesc " _
+            & "from tblCustomers where strCustName = @SQstrName"
+
+
+            sqlCommand.CommandText = strSQL
+            sqlCommand.Parameters.AddWithValue("@SQstrName", txtCustNumber.Text)
+
+            Using sdr As SqlDataReader = sqlCommand.ExecuteReader
+
+                ' With several matching rows the last one wins; with none, strCustomerName keeps
+                ' its earlier value.
+                While sdr.Read
+
+                    CustomerQueryValue = CStr(sdr.Item(0))
+                    strCustomerName = CustomerQueryValue
+
+                End While
+
+
+                sdr.Close()
+
+
+            End Using
+
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+
+        Finally
+
+
+            Try
+
+                ' ConnectionState.Closed is 0, so any other state counts as True and the
+                ' connection is closed here, even if it was already open before this call.
+                If cn.State Then
+                    cn.Close()
+                End If
+
+            Catch
+            End Try
+
+        End Try
+
+    End Sub
+End Class
+End Namespace
