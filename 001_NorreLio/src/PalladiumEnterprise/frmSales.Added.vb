@@ -127,5 +127,37 @@ Partial Public Class frmSales
         End Try
 
     End Sub
+    ''' <summary>
+    ''' The exchange rate of the customer's currency on the document date: 1 for the home currency,
+    ''' else the latest rate in tblCurrencyExc dated on or before it (written after the sales
+    ''' invoice view's own). With no currency or no rate the rate box is left as it was.
+    ''' </summary>
+    Private Sub LoadExchangeRate()
+        If Len(strCustCurrencyCode) = 0 Then Exit Sub
+        If StrComp(strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode, CompareMethod.Text) = 0 Then
+            nudExchange.Value = 1D
+            Exit Sub
+        End If
+        Dim blnOpened As Boolean = False
+        Try
+            If mSystemVariables.cn.State <> ConnectionState.Open Then
+                mSystemVariables.cn.Open()
+                blnOpened = True
+            End If
+            Dim SQLCommand As New SqlCommand("SELECT decRate FROM tblCurrencyExc WHERE strCurrency = @SQCurrency AND dteDate = (SELECT MAX(dteDate) FROM tblCurrencyExc WHERE strCurrency = @SQCurrency AND dteDate <= @SQTransDate)", mSystemVariables.cn)
+            SQLCommand.Parameters.AddWithValue("@SQCurrency", strCustCurrencyCode)
+            SQLCommand.Parameters.AddWithValue("@SQTransDate", dtpDocDate.Value)
+            Dim objRate As Object = SQLCommand.ExecuteScalar()
+            If objRate IsNot Nothing AndAlso Not IsDBNull(objRate) Then nudExchange.Value = CDec(objRate)
+        Catch ex As Exception
+        Finally
+            If blnOpened Then
+                Try
+                    If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
+                Catch
+                End Try
+            End If
+        End Try
+    End Sub
 End Class
 End Namespace
