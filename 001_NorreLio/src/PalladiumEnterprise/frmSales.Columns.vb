@@ -138,5 +138,25 @@ Partial Public Class frmSales
         decAutoBuildMALocation = 7
         decAutoBuildMAMain = 8
     End Enum
+    ' Col: the names of the backorder check (frmSales.24) and the totals for conversion (frmSales.26).
+    Private Enum Col
+        Item = SalesGridCols.Col0
+        ItemID = SalesGridCols.Number
+        strPartNumber = SalesGridCols.Number
+        strPartDescription = SalesGridCols.Description
+        Quantity = SalesGridCols.Qty
+        dblQuantity = SalesGridCols.Qty
+        dblUnitPrice = SalesGridCols.Price
+        strTaxCode = SalesGridCols.TaxCode
+        dblLineTotal = SalesGridCols.Amount
+        intTaxLine = SalesGridCols.TaxOject
+        AllowPartialBackorder = SalesGridCols.CancelItemOrder
+        AllowBackOrder = SalesGridCols.BitSOToSI
+        dblItemWeight = SalesGridCols.ItemWeight
+        dblItemVolumetric = SalesGridCols.VolumetricWeight
+        DeliveryCostLine = SalesGridCols.DelCost
+        intBillingMethod = SalesGridCols.BillingMethod
+        OldQuantity = SalesGridCols.OldQty
+    End Enum
 End Class
 End Namespace
