@@ -73,12 +73,12 @@ Partial Public Class frmSales
                 ' Proof-of-delivery documents stored under this transaction's own key are removed
                 ' together with the discarded entry.
                 If Not IsNothing(strPODGuid) Then
-                    Dim sd As New Document
+                    Dim sd As New Global.Palladium.DAL.Document
                     sd.strDocumentNumber = strPODGuid
                     sd.strType = "POD"
-                    Dim lstDocuments As List(Of Document) = PLDAL.Documents_Search(sd)
+                    Dim lstDocuments As List(Of Global.Palladium.DAL.Document) = PLDAL.Documents_Search(sd)
 
-                    For Each doc As Document In lstDocuments
+                    For Each doc As Global.Palladium.DAL.Document In lstDocuments
                         ' If a search or delete throws, the outer Catch ends the remaining cleanup
                         ' and the form still closes.
                         PLDAL.Documents_Delete(doc.lngDocumentID.Value)
@@ -86,12 +86,12 @@ Partial Public Class frmSales
                 End If
 
                 If Not IsNothing(strTempGuid) Then
-                    Dim sd As New Document
+                    Dim sd As New Global.Palladium.DAL.Document
                     sd.strDocumentNumber = strTempGuid
                     sd.strType = ""
-                    Dim lstDocuments As List(Of Document) = PLDAL.Documents_Search(sd)
+                    Dim lstDocuments As List(Of Global.Palladium.DAL.Document) = PLDAL.Documents_Search(sd)
 
-                    For Each doc As Document In lstDocuments
+                    For Each doc As Global.Palladium.DAL.Document In lstDocuments
                         PLDAL.Documents_Delete(doc.lngDocumentID.Value)
                     Next
                 End If

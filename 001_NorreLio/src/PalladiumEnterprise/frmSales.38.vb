@@ -61,28 +61,28 @@ Partial Public Class frmSales
             'UPDATING DA Documents Table Lines
             '=================================
             Dim DALHelper As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(PL_CurrentConnectionString)
-            Dim doc As Document = New Document
+            Dim doc As Global.Palladium.DAL.Document = New Global.Palladium.DAL.Document
 
             ' Update All lines with GUID to avoid conflicts with existing Ids 
             doc.strDocumentNumber = DocNumber
-            Dim oListGUID As List(Of Document)
+            Dim oListGUID As List(Of Global.Palladium.DAL.Document)
             oListGUID = DALHelper.Documents_Search(doc)
             ' Each document found for the DA is saved again under strTempGuid with its ID cleared,
             ' as the note above about ID conflicts says.
-            For Each docItem As Document In oListGUID
+            For Each docItem As Global.Palladium.DAL.Document In oListGUID
                 docItem.strDocumentNumber = strTempGuid
                 docItem.lngDocumentID = Nothing
                 DALHelper.Documents_Save(docItem)
             Next
 
             'Now we need to UPDATE the PODs this will be renamed to the DEFAULT PODS coming from the DA.
-            Dim docPOD As Document = New Document
+            Dim docPOD As Global.Palladium.DAL.Document = New Global.Palladium.DAL.Document
             docPOD.strDocumentNumber = DocNumber
             docPOD.strType = "POD"
-            Dim oListPODs As List(Of Document)
+            Dim oListPODs As List(Of Global.Palladium.DAL.Document)
             oListPODs = DALHelper.Documents_Search(docPOD)
             ' POD documents are saved again under strPODGuid, keeping their type.
-            For Each docItemPOD As Document In oListPODs
+            For Each docItemPOD As Global.Palladium.DAL.Document In oListPODs
                 docItemPOD.strDocumentNumber = strPODGuid
                 docItemPOD.lngDocumentID = Nothing
                 docItemPOD.strType = "POD"

@@ -1613,7 +1613,7 @@ FoundPart:
 
             Try
                 '.NET 4.5 Upgrade - Added the try
-                General.SetExistingFiles(DocNumber.Replace("'", ""), PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+                Global.Palladium.Controls.General.SetExistingFiles(DocNumber.Replace("'", ""), PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
             Catch y As Exception
                 InteropHelper.LogError(y)
             End Try
