@@ -642,7 +642,7 @@ Partial Public Class frmSales
 
             If cboSalesPerson.SelectedIndex < 0 Then
                 'There is no sales person selected, if this sales person required?
-                If SalesPersonRequired = PL_SalesPersonReq.IsRequired Then
+                If SalesPersonRequired = mEnums.PL_SalesPersonReq.IsRequired Then
                     If MessageBox.Show("Sales Person is Blank." & ControlChars.NewLine _
                                     & ControlChars.NewLine _
                                     & mSystemVariables.PL_MessageDisplay, Application.ProductName _
@@ -653,7 +653,7 @@ Partial Public Class frmSales
                         GoTo get_out
                     End If
 
-                ElseIf SalesPersonRequired = PL_SalesPersonReq.Enforced Then
+                ElseIf SalesPersonRequired = mEnums.PL_SalesPersonReq.Enforced Then
                     MessageBox.Show("Your System Administrator Has Determined That Sales Persons Cannot Be Left Blank. Please Add The Appropriate Sales Person And Try Again.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     btnRecord.Tag = ""
                     JSqlCommand.ClearSQLS()
@@ -1346,7 +1346,7 @@ GetOutOfCreditLoop:
                     End If
                     If strLineSP.Length = 0 Then
                         'There is no sales person against this line, if this sales person required?
-                        If SalesPersonRequired = PL_SalesPersonReq.IsRequired Then
+                        If SalesPersonRequired = mEnums.PL_SalesPersonReq.IsRequired Then
                             If Not blnWarnedForLineSP Then
                                 If MessageBox.Show("Sales Person (Line Level) is Blank." & ControlChars.NewLine _
                                                 & ControlChars.NewLine _
@@ -1359,7 +1359,7 @@ GetOutOfCreditLoop:
                                     GoTo get_out
                                 End If
                             End If
-                        ElseIf SalesPersonRequired = PL_SalesPersonReq.Enforced Then
+                        ElseIf SalesPersonRequired = mEnums.PL_SalesPersonReq.Enforced Then
                             Throw New InvalidUserOperationException("Your System Administrator Has Determined That Sales Persons (Line Level) Cannot Be Left Blank. Please Add The Appropriate Sales Person And Try Again.")
                         End If
 

@@ -4,7 +4,7 @@ Imports C1.C1Excel
 Imports Palladium.Controls
 Imports C1.Win.C1FlexGrid
 Imports C1.Win.C1Command
-Imports NorreLio.PalladiumEnterprise.AcumaticaWebReference
+Imports Palladium.ViewModels.AcumaticaWebReference
 
 
 
