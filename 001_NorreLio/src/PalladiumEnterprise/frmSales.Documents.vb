@@ -231,7 +231,8 @@ Partial Public Class frmSales
                 End With
                 cmdLine.ExecuteNonQuery()
 
-                oInvEntries.Add(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), decStockQty, intLine, False, 0, 0, Math.Round(decTotExc * decRate, 2))
+                ' A line without a quantity (a note or a zero line) moves no stock and earns nothing.
+                If decStockQty <> 0 Then oInvEntries.Add(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), decStockQty, intLine, False, 0, 0, Math.Round(decTotExc * decRate, 2))
 
                 'Tax by its linked account
                 Dim oTaxLine As clTaxLine = TryCast(flxSales(r, COL_TAX_LINE), clTaxLine)
