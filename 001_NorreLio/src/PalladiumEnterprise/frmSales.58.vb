@@ -83,7 +83,7 @@ Partial Public Class frmSales
         Using da As New SqlDataAdapter(thirdcmd)
             da.Fill(dtrecord)
         End Using
-        Dim CurrentUserrow As Data.DataRow = dtUserNames.NewRow()
+        Dim CurrentUserrow As Global.System.Data.DataRow = dtUserNames.NewRow()
         CurrentUserrow.Item("strEmail") = IIf(IsDBNull(dtrecord.Rows(0).Item("strEmail")), String.Empty, dtrecord.Rows(0).Item("strEmail").ToString())
         CurrentUserrow.Item("strCellNumber") = IIf(IsDBNull(dtrecord.Rows(0).Item("strCellNumber")), String.Empty, dtrecord.Rows(0).Item("strCellNumber").ToString())
         CurrentUserrow.Item("strPreferredNotification") = String.Empty
@@ -116,7 +116,7 @@ Partial Public Class frmSales
             Using da As New SqlDataAdapter(thirdcmd)
                 da.Fill(dttable)
             End Using
-            Dim CurrentEmailRow As Data.DataRow = dtUserNames.NewRow()
+            Dim CurrentEmailRow As Global.System.Data.DataRow = dtUserNames.NewRow()
             CurrentEmailRow.Item("strEmail") = IIf(IsDBNull(dttable.Rows(0).Item("strEmail")), String.Empty, dttable.Rows(0).Item("strEmail").ToString())
             CurrentEmailRow.Item("strCellNumber") = IIf(IsDBNull(dttable.Rows(0).Item("strCellNumber")), String.Empty, dttable.Rows(0).Item("strCellNumber").ToString())
             CurrentEmailRow.Item("strPreferredNotification") = IIf(dttable.Rows(0).Item("strPreferredNotification").ToString().ToLower = "none", "EMAIL", dttable.Rows(0).Item("strPreferredNotification".ToString()))

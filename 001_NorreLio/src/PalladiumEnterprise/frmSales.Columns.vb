@@ -158,5 +158,16 @@ Partial Public Class frmSales
         intBillingMethod = SalesGridCols.BillingMethod
         OldQuantity = SalesGridCols.OldQty
     End Enum
+    ' PL_SalesLines: the names the bin quantities of a line read (frmSales.30).
+    Private Enum PL_SalesLines
+        PartNumber = SalesGridCols.Number
+        Location = SalesGridCols.Location
+    End Enum
+
+    ' SalesFieldIndex: the columns shown or hidden with the document type (frmSales.13).
+    Private Enum SalesFieldIndex
+        NettDisc = SalesGridCols.DiscountInvisible
+        SerialNo = SalesGridCols.SerialLot
+    End Enum
 End Class
 End Namespace
