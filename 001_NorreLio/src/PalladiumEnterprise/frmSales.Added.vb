@@ -159,5 +159,29 @@ Partial Public Class frmSales
             End If
         End Try
     End Sub
+    ''' <summary>
+    ''' Whether the chosen payment type (cboPayment) is an account tender (tblTenderTypes.bitAccount),
+    ''' as the contract billing invoices read it: blnOnAccount. An unknown tender leaves it False.
+    ''' </summary>
+    Private Sub GetPaymentMethodDetails()
+        Dim blnCloseCN As Boolean = False
+        Try
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                blnCloseCN = True
+            End If
+            blnOnAccount = False
+            Dim cmdTT As New SqlCommand("SELECT bitAccount FROM tblTenderTypes WHERE strName = @SQstrName", cn)
+            cmdTT.Parameters.AddWithValue("@SQstrName", cboPayment.Text)
+            Dim objAccount As Object = cmdTT.ExecuteScalar()
+            If objAccount IsNot Nothing AndAlso Not IsDBNull(objAccount) Then blnOnAccount = CBool(objAccount)
+        Catch
+        Finally
+            Try
+                If blnCloseCN AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Sub
 End Class
 End Namespace
