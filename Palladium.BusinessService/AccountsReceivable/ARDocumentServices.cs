@@ -75,16 +75,23 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// <summary>The first tender type.</summary>
         public string GetTenderTypes() => Scalar<string>("SELECT TOP 1 strName FROM tblTenderTypes WHERE ISNULL(bitInActive, 0) = 0 ORDER BY intDisplayOrder, strName");
 
-        /// <summary>Keeps the reserve (an invoice held reserved) and the invoice number it took.</summary>
+        /// <summary>
+        /// Keeps the reserve as 001's frmSalesReserve does: a document held reserved under the
+        /// number the screen formatted from <paramref name="nextId"/> (the next invoice or credit
+        /// note number), and tblLastIDs moved on to it.
+        /// </summary>
         public string SaveSalesReserve(InvoiceDocEntity invoiceDocObject, bool isCheckedInvoice, long nextId)
         {
             var doc = invoiceDocObject;
+            string column = isCheckedInvoice ? "lngInvNumber" : "lngCNNumber";
             using (var db = Open(true))
             {
-                db.Execute("INSERT INTO tblInvoiceDoc (strInvDocID, dteSystemDate, dteJournalDate, strCustName, strReference, decSubTotal, decVAT, decTotal, strTerm, strNotes, bitReserved, bitPrinted, bitEmailed) VALUES (@SQDoc, GETDATE(), @SQDate, @SQCust, @SQRef, @SQSub, 0, @SQTotal, @SQTerm, @SQNotes, @SQReserved, 0, 0)",
-                    new { SQDoc = doc.InvDocID, SQDate = doc.JournalDate == default(DateTime) ? DateTime.Today : doc.JournalDate, SQCust = doc.CustName, SQRef = doc.Reference, SQSub = doc.SubTotal, SQTotal = doc.Total, SQTerm = doc.Term, SQNotes = doc.Notes, SQReserved = !isCheckedInvoice });
-                if (db.Execute("UPDATE tblLastIDs SET lngInvNumber = @SQNum WHERE ISNULL(lngInvNumber, 0) < @SQNum", new { SQNum = nextId }) == 0 && db.Scalar<int>("SELECT COUNT(*) FROM tblLastIDs") == 0)
-                    db.Execute("INSERT INTO tblLastIDs (lngInvNumber) VALUES (@SQNum)", new { SQNum = nextId });
+                db.Execute("INSERT INTO tblInvoiceDoc (strInvDocID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, strTerm, strNotes, bitReserved, strCurrency, bitPrinted, bitEmailed, bitNoPODRequired, dteField13, dteField14) " +
+                    "VALUES (@SQDoc, GETDATE(), @SQDate, @SQRequired, @SQUser, @SQCust, @SQRef, @SQSub, 0, @SQTotal, @SQTerm, @SQNotes, 1, @SQCurrency, 0, 0, @SQNoPOD, @SQField13, @SQField14)",
+                    new { SQDoc = doc.InvDocID, SQDate = doc.JournalDate == default(DateTime) ? DateTime.Today : doc.JournalDate, SQRequired = doc.Required, SQUser = doc.UserName, SQCust = doc.CustName, SQRef = doc.Reference, SQSub = doc.SubTotal, SQTotal = doc.Total,
+                        SQTerm = doc.Term, SQNotes = doc.Notes, SQCurrency = doc.Currency, SQNoPOD = doc.IsNoPODRequired, SQField13 = doc.Field13, SQField14 = doc.Field14 });
+                if (db.Execute("UPDATE tblLastIDs SET " + column + " = @SQNum WHERE ISNULL(" + column + ", 0) < @SQNum", new { SQNum = nextId }) == 0 && db.Scalar<int>("SELECT COUNT(*) FROM tblLastIDs") == 0)
+                    db.Execute("INSERT INTO tblLastIDs (" + column + ") VALUES (@SQNum)", new { SQNum = nextId });
                 db.Commit();
             }
             return Success;
