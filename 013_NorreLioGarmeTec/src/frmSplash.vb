@@ -49,7 +49,7 @@ Public Class frmSplash
         ' 96 and 144 are left alone.
         If 100 < DPI_X And 125 > DPI_X Then
             Dim aList As New List(Of String)
-            Dim FontResize As New NorreLio.FontResize
+            Dim FontResize As New FontResize
 
             FontResize.ChangeFontSize(Me, aList)
 

@@ -237,7 +237,7 @@ Public Class ucRptTrialBalSetup
                 Dim viewer As New RptReportViewer(Nothing)
                 viewer.objUserControl = Me
                 viewer.objParentForm = parentForm
-                viewer.strReportFilterName = Common.strTrialBalance
+                viewer.strReportFilterName = strTrialBalance
                 viewer.btnRedo.Visibility = Visibility.Visible
                 viewer.Title = "Trial Balance"
                 viewer.vvReport.LoadDocument(aReport)

@@ -659,6 +659,20 @@ CREATE TABLE [dbo].[tblDBHist] (
 )
 GO
 
+-- The version of the company's data, read by position by the multi-company reporting tool (013):
+-- the year version in the third column, the product (9 Premium) in the fifth.
+CREATE TABLE [dbo].[tblVersion] (
+    [strVersion] nvarchar(50) NULL,
+    [dteUpdated] datetime NULL,
+    [intYearVersion] int NULL,
+    [intRevision] int NULL,
+    [intProductID] int NULL
+)
+GO
+
+INSERT INTO [dbo].[tblVersion] ([strVersion], [dteUpdated], [intYearVersion], [intRevision], [intProductID]) VALUES (N'2023.9', GETDATE(), 2023, 0, 9)
+GO
+
 CREATE TABLE [dbo].[tblHistoryOn] (
     [blnHistoryOn] bit NULL DEFAULT 0
 )

@@ -1,0 +1,29 @@
+''' <summary>
+''' Data set of the income summary (arIncomeSum.rdlx): one row per company and account, filled by
+''' position: company name, account type, "number description", amount and the report section
+''' (0 revenue, 1 cost of sales, 2 gross profit, 3 staff, 4 depreciation).
+''' </summary>
+Public Class dsIncomeSum
+    Inherits System.Data.DataSet
+
+    Private ReadOnly _tblIncome As System.Data.DataTable
+
+    Public Sub New()
+        Me.DataSetName = "dsIncomeSum"
+        _tblIncome = New System.Data.DataTable("tblIncome")
+        With _tblIncome.Columns
+            .Add("CoName", GetType(String))
+            .Add("Type", GetType(Integer))
+            .Add("Account", GetType(String))
+            .Add("Amount", GetType(Decimal))
+            .Add("Section", GetType(Integer))
+        End With
+        Me.Tables.Add(_tblIncome)
+    End Sub
+
+    Public ReadOnly Property tblIncome As System.Data.DataTable
+        Get
+            Return _tblIncome
+        End Get
+    End Property
+End Class

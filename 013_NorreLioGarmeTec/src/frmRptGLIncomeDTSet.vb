@@ -1,0 +1,30 @@
+''' <summary>
+''' The options dialog of the income statement (detail): a Windows Forms dialog that hosts the WPF setup
+''' ucRptIncomeDTSet in an ElementHost. frmMCR opens it; the report viewer's Redo opens it as a dialog and
+''' reads the choices from ucRptIncomeDTSet. The control finds this form through its host and sets the
+''' dialog result on OK and Cancel.
+''' </summary>
+Public Class frmRptGLIncomeDTSet
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ElementHost1 As System.Windows.Forms.Integration.ElementHost
+    Friend ucRptIncomeDTSet As ucRptIncomeDTSet
+
+    Public Sub New()
+        Me.ucRptIncomeDTSet = New ucRptIncomeDTSet
+        Me.ElementHost1 = New System.Windows.Forms.Integration.ElementHost
+        Me.ElementHost1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ElementHost1.Name = "ElementHost1"
+        Me.ElementHost1.Child = Me.ucRptIncomeDTSet
+        Me.ClientSize = New System.Drawing.Size(360, 240)
+        Me.Controls.Add(Me.ElementHost1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Name = "frmRptGLIncomeDTSet"
+        Me.Text = "Income Statement (Detail)"
+    End Sub
+
+End Class
