@@ -219,7 +219,7 @@ Class clAcctLegend
         End Try
     End Sub
 
-    Default ReadOnly Property AccTypeLine(ByVal Index As Integer) As clAccountLegend
+    Default ReadOnly Property Item(ByVal Index As Integer) As clAccountLegend
         Get
             Return DirectCast(InnerList.Item(Index), clAccountLegend)
         End Get

@@ -16,6 +16,12 @@ Public Class clFile
     Public Property intGLNumber As String
     Public Property intFileType As Integer
     Public Property intStatus As Integer
+    ''' <summary>The name the file was attached under (the account card finds its files by it).</summary>
+    Public ReadOnly Property strOriginalFileName As String
+        Get
+            Return strFileName
+        End Get
+    End Property
     Public ReadOnly Property strStatus As String
         Get
             Return [Enum].GetName(GetType(mEntEnums.PL_FileStatus), intStatus)

@@ -139,12 +139,12 @@ Partial Public Class frmAccount
                     Do
 
                         'Check Segment Code available or Not
-                        Dim SegmentCodeObject As New Palladium.DAL.GLSegmentSetup
+                        Dim SegmentCodeObject As New Global.Palladium.DAL.GLSegmentSetup
                         SegmentCodeObject.strCode = segment
                         ' Segment ids are 1-based by position, so the first segment of "1000-20"
                         ' is looked up as id 1 and "20" as id 2.
                         SegmentCodeObject.intSegmentId = k + 1
-                        Dim lstSegmentDetails As BindingList(Of Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(SegmentCodeObject)
+                        Dim lstSegmentDetails As BindingList(Of Global.Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(SegmentCodeObject)
                         If lstSegmentDetails Is Nothing Or lstSegmentDetails.Count <= 0 Then
                             '*****Added By 21 Feb 2012*****
                             'First Check For Segment Format Setup Available Or Not
@@ -154,7 +154,7 @@ Partial Public Class frmAccount
 
                             MessageBox.Show("This segment code '" & segment & "' is not available. Please first insert segment code details.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
-                            Dim segmentFormat As New Palladium.DAL.GLSegmentFormatSetup
+                            Dim segmentFormat As New Global.Palladium.DAL.GLSegmentFormatSetup
                             Dim strFormat As String = String.Empty
                             Dim intSegmentFormatNoOfCharaters As Integer = 0
                             Dim intFieldOrderNo As Integer = -1
@@ -263,10 +263,10 @@ Partial Public Class frmAccount
                         Dim strAccountNumberParts() As String = mskAccountNumber.Text.Split("-")
                         Dim strAccountNumber As String = strAccountNumberParts(0)
 
-                        Dim segObj As New Palladium.DAL.GLSegmentSetup
+                        Dim segObj As New Global.Palladium.DAL.GLSegmentSetup
                         segObj.strCode = strAccountNumber
                         segObj.intSegmentId = 1
-                        Dim objSegList As BindingList(Of Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(segObj)
+                        Dim objSegList As BindingList(Of Global.Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(segObj)
                         If objSegList IsNot Nothing AndAlso objSegList.Count > 0 Then
                             ' The first-segment record must have both a class and a group code,
                             ' because .Value is read without a check.
@@ -289,10 +289,10 @@ Partial Public Class frmAccount
                 ' until the mask is full.
                 If mskAccountNumber.MaskFull Then
                     Do
-                        Dim SegmentCodeObject As New Palladium.DAL.GLSegmentSetup
+                        Dim SegmentCodeObject As New Global.Palladium.DAL.GLSegmentSetup
                         SegmentCodeObject.strCode = mskAccountNumber.Text
                         SegmentCodeObject.intSegmentId = 1
-                        Dim lstSegmentDetails As BindingList(Of Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(SegmentCodeObject)
+                        Dim lstSegmentDetails As BindingList(Of Global.Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(SegmentCodeObject)
                         If lstSegmentDetails Is Nothing Or lstSegmentDetails.Count <= 0 Then
                             '*****Added By 21 Feb 2012*****
                             'First Check For Segment Format Setup Available Or Not
@@ -302,7 +302,7 @@ Partial Public Class frmAccount
 
                             MessageBox.Show("This segment code '" & mskAccountNumber.Text & "' is not available. Please first insert segment code details.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
-                            Dim segmentFormat As New Palladium.DAL.GLSegmentFormatSetup
+                            Dim segmentFormat As New Global.Palladium.DAL.GLSegmentFormatSetup
                             Dim strFormat As String = String.Empty
                             Dim intSegmentFormatNoOfCharaters As Integer = 0
                             Dim intFieldOrderNo As Integer = -1
@@ -355,10 +355,10 @@ Partial Public Class frmAccount
                         Dim strGetFromDBAccountNumber() As String = mskAccountNumber.Text.Split("-")
                         Dim strAccountNumber As String = strGetFromDBAccountNumber(0)
 
-                        Dim segObj As New Palladium.DAL.GLSegmentSetup
+                        Dim segObj As New Global.Palladium.DAL.GLSegmentSetup
                         segObj.strCode = strAccountNumber
                         segObj.intSegmentId = 1
-                        Dim objSegList As BindingList(Of Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(segObj)
+                        Dim objSegList As BindingList(Of Global.Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(segObj)
                         If objSegList IsNot Nothing AndAlso objSegList.Count > 0 Then
                             strAccountClass = clCommonFunctions.GetAccountClassNameDBFromId(dal, objSegList(0).intAccClass.Value)
                             strAccountGroup = clCommonFunctions.GetAccountGroupNameFromId(objSegList(0).intGroupCode.Value)
@@ -386,10 +386,10 @@ Partial Public Class frmAccount
         Dim strDescription As New Text.StringBuilder
         Dim strAccountNo As New Text.StringBuilder
         For Each segment In strSegmentParts
-            Dim segmentSetup = New Palladium.DAL.GLSegmentSetup
+            Dim segmentSetup = New Global.Palladium.DAL.GLSegmentSetup
             segmentSetup.strCode = segment
             segmentSetup.intSegmentId = intIndex + 1
-            Dim segmentSetupFetch As BindingList(Of Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(segmentSetup)
+            Dim segmentSetupFetch As BindingList(Of Global.Palladium.DAL.GLSegmentSetup) = dal.GLSegmentSetup_Search(segmentSetup)
             If segmentSetupFetch IsNot Nothing AndAlso segmentSetupFetch.Count > 0 Then
                 strAccountNo.Append(segmentSetupFetch(0).strCode & "-")
                 strDescription.Append(segmentSetupFetch(0).strDescription & " ")
@@ -471,7 +471,7 @@ Partial Public Class frmAccount
 
                 objTrans = cn.BeginTransaction
 
-                For Each _GLSegmentSetup As Palladium.DAL.GLSegmentSetup In frmSegmentSetup.dgItems.ItemsSource
+                For Each _GLSegmentSetup As Global.Palladium.DAL.GLSegmentSetup In frmSegmentSetup.dgItems.ItemsSource
                     ' Only rows with a code, a description and the edit flag set are written. Rows
                     ' missing either text are ignored.
                     If Not String.IsNullOrEmpty(_GLSegmentSetup.strCode) AndAlso Not String.IsNullOrEmpty(_GLSegmentSetup.strDescription) AndAlso _GLSegmentSetup.bitEdit Then
@@ -520,13 +520,13 @@ Partial Public Class frmAccount
                     End If
                 Next
 
-                For Each _GLSegmentSetup As Palladium.DAL.GLSegmentSetup In frmSegmentSetup.dgItems.ItemsSource
+                For Each _GLSegmentSetup As Global.Palladium.DAL.GLSegmentSetup In frmSegmentSetup.dgItems.ItemsSource
                     ' This pass does not look at the edit flag. Every row with a code and
                     ' description is processed, but only when the segment id is 1.
                     If Not String.IsNullOrEmpty(_GLSegmentSetup.strCode) AndAlso Not String.IsNullOrEmpty(_GLSegmentSetup.strDescription) AndAlso intSegmentId = 1 Then
-                        Dim lstAccounts As BindingList(Of Palladium.DAL.Account) = dal.Accounts_SelectAll(cn, objTrans)
+                        Dim lstAccounts As BindingList(Of Global.Palladium.DAL.Account) = dal.Accounts_SelectAll(cn, objTrans)
                         If lstAccounts IsNot Nothing And lstAccounts.Count > 0 Then
-                            Dim lstAllAccount As List(Of Palladium.DAL.Account) = clCommonFunctions.GetAllAccountsFromAccountNumberSegmentCode(dal, _GLSegmentSetup.strCode, lstAccounts, cn, objTrans)
+                            Dim lstAllAccount As List(Of Global.Palladium.DAL.Account) = clCommonFunctions.GetAllAccountsFromAccountNumberSegmentCode(dal, _GLSegmentSetup.strCode, lstAccounts, cn, objTrans)
                             ' When the class was edited, the account list is first narrowed by
                             ' class. The user is then asked before those accounts are changed.
                             If _GLSegmentSetup.bitClassEdit Then
@@ -543,7 +543,7 @@ Partial Public Class frmAccount
                                     End If
                                 End If
                             End If
-                            For Each _objAccount As Palladium.DAL.Account In lstAllAccount
+                            For Each _objAccount As Global.Palladium.DAL.Account In lstAllAccount
                                 ' The group, type and class must all have values here, because
                                 ' .Value is read for each of them.
                                 dal.Accounts_UpdateGroupCodeTypeClass(_objAccount.intGLNumber, _GLSegmentSetup.intGroupCode.Value, _GLSegmentSetup.intAccType.Value, _GLSegmentSetup.intAccClass.Value, cn, objTrans)

@@ -17,7 +17,7 @@ Partial Public Class frmAccount
     ''' Reloads the account whose number is in mskAccountNumber and rebuilds every tab to fit its
     ''' group code. Group codes 1 and 2 get full details, while 3, 4 and 5 only get header fields.
     ''' </summary>
-    Private Sub RefreshFormAfterEditSegmentCodes()
+    Friend Sub RefreshFormAfterEditSegmentCodes()
         ' Nothing is reloaded until every position of the mask is filled. A partly typed number
         ' leaves the form unchanged.
         If mskAccountNumber.MaskCompleted = True Then

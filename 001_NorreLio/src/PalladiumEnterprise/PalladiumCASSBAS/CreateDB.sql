@@ -2724,8 +2724,16 @@ CREATE TABLE [dbo].[tblCubeTracking] (
 )
 GO
 
+-- An account's attached files, in the column order frmAccount reads them.
 CREATE TABLE [dbo].[tblAccountF] (
-    [intGLNumber] nvarchar(50) NULL
+    [intGLNumber] nvarchar(50) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 

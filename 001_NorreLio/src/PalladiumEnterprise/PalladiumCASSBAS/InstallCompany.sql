@@ -506,6 +506,13 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
 GO
 
+-- The account legend (each type's number range) and the account-number format the account card
+-- uses: one four-digit segment, whose codes are the account numbers.
+INSERT INTO tblAccountsLegend (intAccType, intGLNumberFrom, intGLNumberTo) VALUES (1, 1000, 1999), (2, 2000, 2999), (3, 3000, 3999), (4, 4000, 4999), (5, 5000, 9999);
+INSERT INTO tblGLSegmentFormatSetup (strGLAccountSegment, strSeg1Name, intSeg1Format, intSeg1Length, bitIsUsed) VALUES ('0000', 'Account', 0, 4, 1);
+INSERT INTO tblGLSegmentSetup (intSegmentId, strCode, strDescription, bitIsPrimary, intAccType, intAccClass, intGroupCode) SELECT 1, intGLNumber, strDesc, 1, intAccType, intAccClass, intGroupCode FROM tblAccounts;
+GO
+
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
 VALUES ('Cash Customer', 'Cash Customer', '', 'Cape Town', '', '', 'ZAR', 'ZA', '1100', 0, 0, '2026-01-01');
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)

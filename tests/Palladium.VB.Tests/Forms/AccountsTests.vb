@@ -1,0 +1,75 @@
+' 001's chart of accounts (frmAccounts, the General Ledger panel's Accounts item) and its account
+' card (frmAccount), against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class AccountsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        ''' <summary>The sample company plus strExtraSql; its session settings as the program sets them.</summary>
+        Friend Shared Function CreateSampleCompany(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String) As String
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim strScript As String = File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+            Dim strCompany As String = server.CreateCompany(Regex.Split(strScript, "^\s*GO\s*$", RegexOptions.Multiline).Where(Function(s) s.Trim().Length > 0).Concat(strExtraSql).ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            Return strCompany
+        End Function
+
+        <Fact>
+        Public Sub LedgerPanelsAccountsItemAddsTheTypedAccountWithItsSegmentsClass()
+            ' The segment code the user set up first (its dialog is WPF): 1050, a cash account.
+            Dim strCompany As String = CreateSampleCompany(server, "INSERT INTO tblGLSegmentSetup (intSegmentId, strCode, strDescription, bitIsPrimary, intAccType, intAccClass, intGroupCode) VALUES (1, '1050', 'Petty Cash', 1, 1, 1, 1)")
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Accounts").Tag))
+                Using frm As frmAccounts = Application.OpenForms.OfType(Of frmAccounts)().Single()
+                    Assert.Contains("1000", frm.lvwAccounts.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                    Dim blnTyped As Boolean = False
+                    DialogPlay.Play(Sub() frm.btnNew.PerformClick(),
+                        Function(dlg)
+                            Dim card As frmAccount = TryCast(dlg, frmAccount)
+                            If card Is Nothing OrElse blnTyped Then Return False
+                            blnTyped = True
+                            card.mskAccountNumber.Text = "1050"
+                            Assert.Equal("Petty Cash", card.txtDesc.Text)
+                            Assert.Equal("Cash", CStr(card.cboClassAsset.SelectedItem))
+                            card.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Equal("1050", frm.AccountNumberAdded)
+                    Dim added As ListViewItem = frm.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "1050")
+                    Assert.Equal({"Petty Cash", "grpAssets"}, {added.SubItems(1).Text, added.Group.Name})
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strDesc, intAccType, intGroupCode, intAccClass, bitBank, strCurrency FROM tblAccounts WHERE intGLNumber = '1050'", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("Petty Cash|1|1|1|True|ZAR", String.Join("|", dr(0), dr(1), dr(2), dr(3), dr(4), dr(5)))
+                End Using
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
