@@ -63,6 +63,7 @@ namespace DevExpress.XtraBars
         public DevExpress.XtraEditors.Repository.RepositoryItem Edit { get; set; }
         public object EditValue { get; set; }
         public int Width { get; set; }
+        public int EditWidth { get; set; }
     }
 
     public class BarSubItem : BarItem
@@ -95,6 +96,7 @@ namespace DevExpress.XtraBars
     public class BarDockControl : Control
     {
         public BarManager Manager { get; set; }
+        public DevExpress.Utils.AppearanceObject Appearance { get; } = new DevExpress.Utils.AppearanceObject();
         public BarDockStyle BarDockStyle { get => (BarDockStyle)Dock; set => Dock = value == BarDockStyle.Top ? DockStyle.Top : value == BarDockStyle.Bottom ? DockStyle.Bottom : value == BarDockStyle.Left ? DockStyle.Left : value == BarDockStyle.Right ? DockStyle.Right : DockStyle.None; }
     }
 
@@ -114,6 +116,7 @@ namespace DevExpress.XtraBars
         public bool AllowCustomization { get; set; } = true;
         public bool AllowQuickCustomization { get; set; } = true;
         public bool ShowFullMenus { get; set; }
+        public bool AllowHtmlText { get; set; }
         public object Controller { get; set; }
 
         void ISupportInitialize.BeginInit() { }
@@ -150,6 +153,14 @@ namespace DevExpress.XtraBars.Ribbon
     public class GalleryItemGroup : Component
     {
         public string Caption { get; set; }
+    }
+
+    /// <summary>A gallery shown in a bar item: its groups of items, their image size and columns.</summary>
+    public class InRibbonGallery
+    {
+        public int ColumnCount { get; set; }
+        public System.Drawing.Size ImageSize { get; set; }
+        public System.Collections.Generic.List<GalleryItemGroup> Groups { get; } = new System.Collections.Generic.List<GalleryItemGroup>();
     }
 }
 

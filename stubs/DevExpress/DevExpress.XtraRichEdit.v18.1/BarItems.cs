@@ -6,16 +6,16 @@ using DevExpress.XtraBars;
 
 namespace DevExpress.XtraRichEdit.UI
 {
-    public class AddParagraphsToTableOfContentItem : BarButtonItem { }
+    public class AddParagraphsToTableOfContentItem : BarSubItem { }
     public class AddSpacingAfterParagraphItem : BarButtonItem { }
     public class AddSpacingBeforeParagraphItem : BarButtonItem { }
     public class CapitalizeEachWordCaseItem : BarButtonItem { }
     public class ChangeCommentItem : BarButtonItem { }
-    public class ChangeFloatingObjectAlignmentItem : BarButtonItem { }
+    public class ChangeFloatingObjectAlignmentItem : BarSubItem { }
     public class ChangeFloatingObjectFillColorItem : BarButtonItem { }
     public class ChangeFloatingObjectOutlineColorItem : BarButtonItem { }
-    public class ChangeFloatingObjectOutlineWeightItem : BarButtonItem { }
-    public class ChangeFloatingObjectTextWrapTypeItem : BarButtonItem { }
+    public class ChangeFloatingObjectOutlineWeightItem : BarEditItem { }
+    public class ChangeFloatingObjectTextWrapTypeItem : BarSubItem { }
     public class ChangeFontBackColorItem : BarButtonItem { }
     public class ChangeFontColorItem : BarButtonItem { }
     public class ChangeFontNameItem : BarEditItem { }
@@ -32,9 +32,9 @@ namespace DevExpress.XtraRichEdit.UI
     public class ChangeSectionPaperKindItem : BarButtonItem { }
     public class ChangeStyleItem : BarEditItem { }
     public class ChangeTableBorderColorItem : BarButtonItem { }
-    public class ChangeTableBorderLineStyleItem : BarButtonItem { }
-    public class ChangeTableBorderLineWeightItem : BarButtonItem { }
-    public class ChangeTableBordersItem : BarButtonItem { }
+    public class ChangeTableBorderLineStyleItem : BarEditItem { }
+    public class ChangeTableBorderLineWeightItem : BarEditItem { }
+    public class ChangeTableBordersItem : BarSubItem { }
     public class ChangeTableCellsShadingItem : BarButtonItem { }
     public class ChangeTextCaseItem : BarSubItem { }
     public class CheckSpellingItem : BarButtonItem { }
@@ -44,7 +44,7 @@ namespace DevExpress.XtraRichEdit.UI
     public class CutItem : BarButtonItem { }
     public class DecreaseIndentItem : BarButtonItem { }
     public class DeleteTableColumnsItem : BarButtonItem { }
-    public class DeleteTableElementsItem : BarButtonItem { }
+    public class DeleteTableElementsItem : BarSubItem { }
     public class DeleteTableItem : BarButtonItem { }
     public class DeleteTableRowsItem : BarButtonItem { }
     public class EditPageFooterItem : BarButtonItem { }
@@ -56,17 +56,25 @@ namespace DevExpress.XtraRichEdit.UI
     public class FileSaveItem : BarButtonItem { }
     public class FindItem : BarButtonItem { }
     public class FloatingObjectBringForwardItem : BarButtonItem { }
-    public class FloatingObjectBringForwardSubItem : BarButtonItem { }
+    public class FloatingObjectBringForwardSubItem : BarSubItem { }
     public class FloatingObjectBringInFrontOfTextItem : BarButtonItem { }
     public class FloatingObjectBringToFrontItem : BarButtonItem { }
     public class FloatingObjectSendBackwardItem : BarButtonItem { }
-    public class FloatingObjectSendBackwardSubItem : BarButtonItem { }
+    public class FloatingObjectSendBackwardSubItem : BarSubItem { }
     public class FloatingObjectSendBehindTextItem : BarButtonItem { }
     public class FloatingObjectSendToBackItem : BarButtonItem { }
     public class FontBar : Bar { }
     public class FontSizeDecreaseItem : BarButtonItem { }
     public class FontSizeIncreaseItem : BarButtonItem { }
-    public class GalleryChangeTableStyleItem : BarButtonItem { }
+    public class GalleryChangeTableStyleItem : BarButtonItem
+    {
+        public object CurrentItem { get; set; }
+        public BarItem DeleteItemLink { get; set; }
+        public BarItem ModifyItemLink { get; set; }
+        public BarItem NewItemLink { get; set; }
+        public object PopupGallery { get; set; }
+        public DevExpress.XtraBars.Ribbon.InRibbonGallery Gallery { get; } = new DevExpress.XtraBars.Ribbon.InRibbonGallery();
+    }
     public class GoToNextHeaderFooterItem : BarButtonItem { }
     public class GoToPageFooterItem : BarButtonItem { }
     public class GoToPageHeaderItem : BarButtonItem { }
@@ -75,7 +83,7 @@ namespace DevExpress.XtraRichEdit.UI
     public class IncreaseIndentItem : BarButtonItem { }
     public class InsertBookmarkItem : BarButtonItem { }
     public class InsertBreakItem : BarSubItem { }
-    public class InsertCaptionPlaceholderItem : BarButtonItem { }
+    public class InsertCaptionPlaceholderItem : BarSubItem { }
     public class InsertColumnBreakItem : BarButtonItem { }
     public class InsertEquationsCaptionItems : BarButtonItem { }
     public class InsertFiguresCaptionItems : BarButtonItem { }
@@ -97,7 +105,7 @@ namespace DevExpress.XtraRichEdit.UI
     public class InsertTableOfContentsItem : BarButtonItem { }
     public class InsertTableOfEquationsItems : BarButtonItem { }
     public class InsertTableOfFiguresItems : BarButtonItem { }
-    public class InsertTableOfFiguresPlaceholderItem : BarButtonItem { }
+    public class InsertTableOfFiguresPlaceholderItem : BarSubItem { }
     public class InsertTableOfTablesItems : BarButtonItem { }
     public class InsertTableRowAboveItem : BarButtonItem { }
     public class InsertTableRowBelowItem : BarButtonItem { }
@@ -124,7 +132,7 @@ namespace DevExpress.XtraRichEdit.UI
     public class ReviewingPaneItem : BarButtonItem { }
     public class SelectTableCellItem : BarButtonItem { }
     public class SelectTableColumnItem : BarButtonItem { }
-    public class SelectTableElementsItem : BarButtonItem { }
+    public class SelectTableElementsItem : BarSubItem { }
     public class SelectTableItem : BarButtonItem { }
     public class SelectTableRowItem : BarButtonItem { }
     public class SetDoubleParagraphSpacingItem : BarButtonItem { }
@@ -147,7 +155,7 @@ namespace DevExpress.XtraRichEdit.UI
     public class SetModerateSectionPageMarginsItem : BarButtonItem { }
     public class SetNarrowSectionPageMarginsItem : BarButtonItem { }
     public class SetNormalSectionPageMarginsItem : BarButtonItem { }
-    public class SetParagraphHeadingLevelItem : BarButtonItem { }
+    public class SetParagraphHeadingLevelItem : BarButtonItem { public int OutlineLevel { get; set; } }
     public class SetPortraitPageOrientationItem : BarButtonItem { }
     public class SetSectionLineNumberingContinuousItem : BarButtonItem { }
     public class SetSectionLineNumberingNoneItem : BarButtonItem { }
@@ -177,15 +185,15 @@ namespace DevExpress.XtraRichEdit.UI
     public class SwitchToDraftViewItem : BarButtonItem { }
     public class SwitchToPrintLayoutViewItem : BarButtonItem { }
     public class SwitchToSimpleViewItem : BarButtonItem { }
-    public class TableStylesBar : BarButtonItem { }
+    public class TableStylesBar : Bar { }
     public class TablesBar : Bar { }
-    public class ToggleBandedColumnsItem : BarButtonItem { }
-    public class ToggleBandedRowsItem : BarButtonItem { }
+    public class ToggleBandedColumnsItem : BarCheckItem { public CheckBoxVisibility CheckBoxVisibility { get; set; } }
+    public class ToggleBandedRowsItem : BarCheckItem { public CheckBoxVisibility CheckBoxVisibility { get; set; } }
     public class ToggleBulletedListItem : BarButtonItem { }
     public class ToggleDifferentFirstPageItem : BarButtonItem { }
     public class ToggleDifferentOddAndEvenPagesItem : BarButtonItem { }
-    public class ToggleFirstColumnItem : BarButtonItem { }
-    public class ToggleFirstRowItem : BarButtonItem { }
+    public class ToggleFirstColumnItem : BarCheckItem { public CheckBoxVisibility CheckBoxVisibility { get; set; } }
+    public class ToggleFirstRowItem : BarCheckItem { public CheckBoxVisibility CheckBoxVisibility { get; set; } }
     public class ToggleFontBoldItem : BarButtonItem { }
     public class ToggleFontDoubleStrikeoutItem : BarButtonItem { }
     public class ToggleFontDoubleUnderlineItem : BarButtonItem { }
@@ -194,8 +202,8 @@ namespace DevExpress.XtraRichEdit.UI
     public class ToggleFontSubscriptItem : BarButtonItem { }
     public class ToggleFontSuperscriptItem : BarButtonItem { }
     public class ToggleFontUnderlineItem : BarButtonItem { }
-    public class ToggleLastColumnItem : BarButtonItem { }
-    public class ToggleLastRowItem : BarButtonItem { }
+    public class ToggleLastColumnItem : BarCheckItem { public CheckBoxVisibility CheckBoxVisibility { get; set; } }
+    public class ToggleLastRowItem : BarCheckItem { public CheckBoxVisibility CheckBoxVisibility { get; set; } }
     public class ToggleLinkToPreviousItem : BarButtonItem { }
     public class ToggleMultiLevelListItem : BarButtonItem { }
     public class ToggleNumberingListItem : BarButtonItem { }
@@ -209,7 +217,7 @@ namespace DevExpress.XtraRichEdit.UI
     public class ToggleShowVerticalRulerItem : BarButtonItem { }
     public class ToggleShowWhitespaceItem : BarButtonItem { }
     public class ToggleTableAutoFitContentsItem : BarButtonItem { }
-    public class ToggleTableAutoFitItem : BarButtonItem { }
+    public class ToggleTableAutoFitItem : BarSubItem { }
     public class ToggleTableAutoFitWindowItem : BarButtonItem { }
     public class ToggleTableCellsAllBordersItem : BarButtonItem { }
     public class ToggleTableCellsBottomBorderItem : BarButtonItem { }
