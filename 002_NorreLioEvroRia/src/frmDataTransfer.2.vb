@@ -131,7 +131,7 @@ Partial Public Class frmDataTransfer
     ''' when saved settings were found.
     ''' </summary>
     Private Sub LoadWizardSetupConnection()
-        Dim lngAllocate As Integer
+        Dim lngAllocate As IntPtr
         Dim strOutput As String, strDescription As String
         Dim intOutputLength, intDescriptionLength, intReturn As Short
         Dim blnTest As Boolean = False

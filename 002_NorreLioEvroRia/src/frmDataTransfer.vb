@@ -25,7 +25,7 @@ Partial Public Class frmDataTransfer
     ''' The ByVal String buffers must be sized beforehand; cbDSNMax and cbDescriptionMax give their
     ''' capacity, and pcbDSN and pcbDescription return the lengths actually written.
     ''' </summary>
-    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As Integer, ByVal fDirection As Short, _
+    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As IntPtr, ByVal fDirection As Short, _
     ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, _
     ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
     ''' <summary>
@@ -33,7 +33,7 @@ Partial Public Class frmDataTransfer
     ''' </summary>
     Private Const SQL_SUCCESS As Integer = 0
     Private Const SQL_FETCH_NEXT As Integer = 1
-    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) _
+    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) _
             As Short
 
 #End Region

@@ -8272,12 +8272,462 @@ CREATE TABLE [dbo].[tblUtilityCustomers] (
 GO
 
 CREATE TABLE [dbo].[tblUtilityPervCustomerMaster] (
-    [bitEvo] bit NULL DEFAULT 0
+    [bitEvo] bit NULL DEFAULT 0,
+    [Category] int NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [CustomerDesc] nvarchar(255) NULL,
+    [BalanceThis01] decimal(19,4) NULL,
+    [BalanceThis02] decimal(19,4) NULL,
+    [BalanceThis03] decimal(19,4) NULL,
+    [BalanceThis04] decimal(19,4) NULL,
+    [BalanceThis05] decimal(19,4) NULL,
+    [BalanceThis06] decimal(19,4) NULL,
+    [BalanceThis07] decimal(19,4) NULL,
+    [BalanceThis08] decimal(19,4) NULL,
+    [BalanceThis09] decimal(19,4) NULL,
+    [BalanceThis10] decimal(19,4) NULL,
+    [BalanceThis11] decimal(19,4) NULL,
+    [BalanceThis12] decimal(19,4) NULL,
+    [BalanceLast01] decimal(19,4) NULL,
+    [BalanceLast02] decimal(19,4) NULL,
+    [BalanceLast03] decimal(19,4) NULL,
+    [BalanceLast04] decimal(19,4) NULL,
+    [BalanceLast05] decimal(19,4) NULL,
+    [BalanceLast06] decimal(19,4) NULL,
+    [BalanceLast07] decimal(19,4) NULL,
+    [BalanceLast08] decimal(19,4) NULL,
+    [BalanceLast09] decimal(19,4) NULL,
+    [BalanceLast10] decimal(19,4) NULL,
+    [BalanceLast11] decimal(19,4) NULL,
+    [BalanceLast12] decimal(19,4) NULL,
+    [PostAddress01] nvarchar(255) NULL,
+    [PostAddress02] nvarchar(255) NULL,
+    [PostAddress03] nvarchar(255) NULL,
+    [PostAddress04] nvarchar(255) NULL,
+    [PostAddress05] nvarchar(255) NULL,
+    [TaxCode] int NULL,
+    [ExemptRef] nvarchar(255) NULL,
+    [PaymentTerms] int NULL,
+    [LastCrDate] datetime NULL,
+    [Blocked] int NULL,
+    [OpenItem] int NULL,
+    [CurrencyCode] int NULL,
+    [CreditLimit] decimal(19,4) NULL,
+    [CurrBalanceThis01] decimal(19,4) NULL,
+    [CurrBalanceThis02] decimal(19,4) NULL,
+    [CurrBalanceThis03] decimal(19,4) NULL,
+    [CurrBalanceThis04] decimal(19,4) NULL,
+    [CurrBalanceThis05] decimal(19,4) NULL,
+    [CurrBalanceThis06] decimal(19,4) NULL,
+    [CurrBalanceThis07] decimal(19,4) NULL,
+    [CurrBalanceThis08] decimal(19,4) NULL,
+    [CurrBalanceThis09] decimal(19,4) NULL,
+    [CurrBalanceThis10] decimal(19,4) NULL,
+    [CurrBalanceThis11] decimal(19,4) NULL,
+    [CurrBalanceThis12] decimal(19,4) NULL,
+    [CurrBalanceLast01] decimal(19,4) NULL,
+    [CurrBalanceLast02] decimal(19,4) NULL,
+    [CurrBalanceLast03] decimal(19,4) NULL,
+    [CurrBalanceLast04] decimal(19,4) NULL,
+    [CurrBalanceLast05] decimal(19,4) NULL,
+    [CurrBalanceLast06] decimal(19,4) NULL,
+    [CurrBalanceLast07] decimal(19,4) NULL,
+    [CurrBalanceLast08] decimal(19,4) NULL,
+    [CurrBalanceLast09] decimal(19,4) NULL,
+    [CurrBalanceLast10] decimal(19,4) NULL,
+    [CurrBalanceLast11] decimal(19,4) NULL,
+    [CurrBalanceLast12] decimal(19,4) NULL,
+    [UserDefined01] nvarchar(255) NULL,
+    [UserDefined02] nvarchar(255) NULL,
+    [UserDefined03] nvarchar(255) NULL,
+    [UserDefined04] nvarchar(255) NULL,
+    [UserDefined05] nvarchar(255) NULL,
+    [UpdatedOn] datetime NULL,
+    [CreateDate] datetime NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblUtilityPervSupplierMaster] (
-    [bitEvo] bit NULL DEFAULT 0
+    [bitEvo] bit NULL DEFAULT 0,
+    [Category] int NULL,
+    [SupplCode] nvarchar(255) NULL,
+    [SupplDesc] nvarchar(255) NULL,
+    [BalanceThis01] decimal(19,4) NULL,
+    [BalanceThis02] decimal(19,4) NULL,
+    [BalanceThis03] decimal(19,4) NULL,
+    [BalanceThis04] decimal(19,4) NULL,
+    [BalanceThis05] decimal(19,4) NULL,
+    [BalanceThis06] decimal(19,4) NULL,
+    [BalanceThis07] decimal(19,4) NULL,
+    [BalanceThis08] decimal(19,4) NULL,
+    [BalanceThis09] decimal(19,4) NULL,
+    [BalanceThis10] decimal(19,4) NULL,
+    [BalanceThis11] decimal(19,4) NULL,
+    [BalanceThis12] decimal(19,4) NULL,
+    [BalanceLast01] decimal(19,4) NULL,
+    [BalanceLast02] decimal(19,4) NULL,
+    [BalanceLast03] decimal(19,4) NULL,
+    [BalanceLast04] decimal(19,4) NULL,
+    [BalanceLast05] decimal(19,4) NULL,
+    [BalanceLast06] decimal(19,4) NULL,
+    [BalanceLast07] decimal(19,4) NULL,
+    [BalanceLast08] decimal(19,4) NULL,
+    [BalanceLast09] decimal(19,4) NULL,
+    [BalanceLast10] decimal(19,4) NULL,
+    [BalanceLast11] decimal(19,4) NULL,
+    [BalanceLast12] decimal(19,4) NULL,
+    [PostAddress01] nvarchar(255) NULL,
+    [PostAddress02] nvarchar(255) NULL,
+    [PostAddress03] nvarchar(255) NULL,
+    [PostAddress04] nvarchar(255) NULL,
+    [PostAddress05] nvarchar(255) NULL,
+    [TaxCode] int NULL,
+    [ExemptRef] nvarchar(255) NULL,
+    [PaymentTerms] int NULL,
+    [LastCrDate] datetime NULL,
+    [Blocked] int NULL,
+    [OpenItem] int NULL,
+    [CurrencyCode] int NULL,
+    [Contact] nvarchar(255) NULL,
+    [Telephone] nvarchar(255) NULL,
+    [Cellphone] nvarchar(255) NULL,
+    [Fax] nvarchar(255) NULL,
+    [UserDefined01] nvarchar(255) NULL,
+    [UserDefined02] nvarchar(255) NULL,
+    [UserDefined03] nvarchar(255) NULL,
+    [UserDefined04] nvarchar(255) NULL,
+    [UserDefined05] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL,
+    [UpdatedOn] datetime NULL,
+    [CreateDate] datetime NULL
+)
+GO
+
+-- The staging copies of the other accounting package's tables that the data importer (002) fills
+-- from its source, one column for each column its queries read; the conversion wizard reads them.
+CREATE TABLE [dbo].[tblUtilityPervLedgerMaster] (
+    [FinancialCategory] int NULL,
+    [AccNumber] nvarchar(255) NULL,
+    [AccDesc] nvarchar(255) NULL,
+    [NumberSubAccs] int NULL,
+    [BalanceThis01] decimal(19,4) NULL,
+    [BalanceThis02] decimal(19,4) NULL,
+    [BalanceThis03] decimal(19,4) NULL,
+    [BalanceThis04] decimal(19,4) NULL,
+    [BalanceThis05] decimal(19,4) NULL,
+    [BalanceThis06] decimal(19,4) NULL,
+    [BalanceThis07] decimal(19,4) NULL,
+    [BalanceThis08] decimal(19,4) NULL,
+    [BalanceThis09] decimal(19,4) NULL,
+    [BalanceThis10] decimal(19,4) NULL,
+    [BalanceThis11] decimal(19,4) NULL,
+    [BalanceThis12] decimal(19,4) NULL,
+    [BalanceLast01] decimal(19,4) NULL,
+    [BalanceLast02] decimal(19,4) NULL,
+    [BalanceLast03] decimal(19,4) NULL,
+    [BalanceLast04] decimal(19,4) NULL,
+    [BalanceLast05] decimal(19,4) NULL,
+    [BalanceLast06] decimal(19,4) NULL,
+    [BalanceLast07] decimal(19,4) NULL,
+    [BalanceLast08] decimal(19,4) NULL,
+    [BalanceLast09] decimal(19,4) NULL,
+    [BalanceLast10] decimal(19,4) NULL,
+    [BalanceLast11] decimal(19,4) NULL,
+    [BalanceLast12] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervFinancialCategories] (
+    [FinCode] int NULL,
+    [FinDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervTaxParameters] (
+    [ID] nvarchar(255) NULL,
+    [TaxControlAcc] nvarchar(255) NULL,
+    [TaxProvisionAcc] nvarchar(255) NULL,
+    [DefaultExclusive] int NULL,
+    [TaxPercent01] decimal(19,4) NULL,
+    [TaxPercent02] decimal(19,4) NULL,
+    [TaxPercent03] decimal(19,4) NULL,
+    [TaxPercent04] decimal(19,4) NULL,
+    [TaxPercent05] decimal(19,4) NULL,
+    [TaxPercent06] decimal(19,4) NULL,
+    [TaxPercent07] decimal(19,4) NULL,
+    [TaxPercent08] decimal(19,4) NULL,
+    [TaxPercent09] decimal(19,4) NULL,
+    [TaxPercent10] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervTaxDescription] (
+    [TaxDesc01] nvarchar(255) NULL,
+    [TaxDesc02] nvarchar(255) NULL,
+    [TaxDesc03] nvarchar(255) NULL,
+    [TaxDesc04] nvarchar(255) NULL,
+    [TaxDesc05] nvarchar(255) NULL,
+    [TaxDesc06] nvarchar(255) NULL,
+    [TaxDesc07] nvarchar(255) NULL,
+    [TaxDesc08] nvarchar(255) NULL,
+    [TaxDesc09] nvarchar(255) NULL,
+    [TaxDesc10] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCustomerCategories] (
+    [CCCode] int NULL,
+    [CCDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervDeliveryAddresses] (
+    [CustomerCode] nvarchar(255) NULL,
+    [CustDelivCode] nvarchar(255) NULL,
+    [SalesmanCode] nvarchar(255) NULL,
+    [Contact] nvarchar(255) NULL,
+    [Telephone] nvarchar(255) NULL,
+    [Cell] nvarchar(255) NULL,
+    [Fax] nvarchar(255) NULL,
+    [DelAddress01] nvarchar(255) NULL,
+    [DelAddress02] nvarchar(255) NULL,
+    [DelAddress03] nvarchar(255) NULL,
+    [DelAddress04] nvarchar(255) NULL,
+    [DelAddress05] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervSalesmanMaster] (
+    [Code] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL,
+    [Blocked] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervSupplierCategories] (
+    [SCCode] int NULL,
+    [SCDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervInventory] (
+    [Category] nvarchar(255) NULL,
+    [ItemCode] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL,
+    [Barcode] nvarchar(255) NULL,
+    [Blocked] int NULL,
+    [Physical] int NULL,
+    [UnitSize] nvarchar(255) NULL,
+    [UserDefText01] nvarchar(255) NULL,
+    [UserDefText02] nvarchar(255) NULL,
+    [UserDefText03] nvarchar(255) NULL,
+    [UserDefNum01] decimal(19,4) NULL,
+    [UserDefNum02] decimal(19,4) NULL,
+    [UserDefNum03] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervInventoryCategory] (
+    [ICCode] nvarchar(255) NULL,
+    [ICDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervInventoryGroups] (
+    [InvGroup] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL,
+    [SalesAcc] nvarchar(255) NULL,
+    [PurchAcc] nvarchar(255) NULL,
+    [COSAcc] nvarchar(255) NULL,
+    [Variance] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervMultiStore] (
+    [StoreCode] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCurrencyFile] (
+    [CurrCode] int NULL,
+    [CurrDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervLedgerParameters] (
+    [LastProfitLossAmt] decimal(19,4) NULL,
+    [SalesAcc] nvarchar(255) NULL,
+    [PurchAcc] nvarchar(255) NULL,
+    [PerStartThis01] datetime NULL,
+    [PerStartLast01] datetime NULL,
+    [PerEndThis12] datetime NULL,
+    [PerEndLast12] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervMultiStoreTrn] (
+    [StoreCode] nvarchar(255) NULL,
+    [ItemCode] nvarchar(255) NULL,
+    [LastInvDate] datetime NULL,
+    [LastPurchDate] datetime NULL,
+    [OpeningQty] decimal(19,4) NULL,
+    [CostThis12] decimal(19,4) NULL,
+    [QtyBuyThis01] decimal(19,4) NULL,
+    [QtyBuyThis02] decimal(19,4) NULL,
+    [QtyBuyThis03] decimal(19,4) NULL,
+    [QtyBuyThis04] decimal(19,4) NULL,
+    [QtyBuyThis05] decimal(19,4) NULL,
+    [QtyBuyThis06] decimal(19,4) NULL,
+    [QtyBuyThis07] decimal(19,4) NULL,
+    [QtyBuyThis08] decimal(19,4) NULL,
+    [QtyBuyThis09] decimal(19,4) NULL,
+    [QtyBuyThis10] decimal(19,4) NULL,
+    [QtyBuyThis11] decimal(19,4) NULL,
+    [QtyBuyThis12] decimal(19,4) NULL,
+    [QtyAdjustThis01] decimal(19,4) NULL,
+    [QtyAdjustThis02] decimal(19,4) NULL,
+    [QtyAdjustThis03] decimal(19,4) NULL,
+    [QtyAdjustThis04] decimal(19,4) NULL,
+    [QtyAdjustThis05] decimal(19,4) NULL,
+    [QtyAdjustThis06] decimal(19,4) NULL,
+    [QtyAdjustThis07] decimal(19,4) NULL,
+    [QtyAdjustThis08] decimal(19,4) NULL,
+    [QtyAdjustThis09] decimal(19,4) NULL,
+    [QtyAdjustThis10] decimal(19,4) NULL,
+    [QtyAdjustThis11] decimal(19,4) NULL,
+    [QtyAdjustThis12] decimal(19,4) NULL,
+    [QtySellThis01] decimal(19,4) NULL,
+    [QtySellThis02] decimal(19,4) NULL,
+    [QtySellThis03] decimal(19,4) NULL,
+    [QtySellThis04] decimal(19,4) NULL,
+    [QtySellThis05] decimal(19,4) NULL,
+    [QtySellThis06] decimal(19,4) NULL,
+    [QtySellThis07] decimal(19,4) NULL,
+    [QtySellThis08] decimal(19,4) NULL,
+    [QtySellThis09] decimal(19,4) NULL,
+    [QtySellThis10] decimal(19,4) NULL,
+    [QtySellThis11] decimal(19,4) NULL,
+    [QtySellThis12] decimal(19,4) NULL,
+    [QtyBuyLast] decimal(19,4) NULL,
+    [QtyAdjustLast] decimal(19,4) NULL,
+    [QtySellLast] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCashBookCurrency] (
+    [AccNumber] nvarchar(255) NULL,
+    [Balance01] decimal(19,4) NULL,
+    [Balance02] decimal(19,4) NULL,
+    [Balance03] decimal(19,4) NULL,
+    [Balance04] decimal(19,4) NULL,
+    [Balance05] decimal(19,4) NULL,
+    [Balance06] decimal(19,4) NULL,
+    [Balance07] decimal(19,4) NULL,
+    [Balance08] decimal(19,4) NULL,
+    [Balance09] decimal(19,4) NULL,
+    [Balance10] decimal(19,4) NULL,
+    [Balance11] decimal(19,4) NULL,
+    [Balance12] decimal(19,4) NULL,
+    [LastBalance01] decimal(19,4) NULL,
+    [LastBalance02] decimal(19,4) NULL,
+    [LastBalance03] decimal(19,4) NULL,
+    [LastBalance04] decimal(19,4) NULL,
+    [LastBalance05] decimal(19,4) NULL,
+    [LastBalance06] decimal(19,4) NULL,
+    [LastBalance07] decimal(19,4) NULL,
+    [LastBalance08] decimal(19,4) NULL,
+    [LastBalance09] decimal(19,4) NULL,
+    [LastBalance10] decimal(19,4) NULL,
+    [LastBalance11] decimal(19,4) NULL,
+    [LastBalance12] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCostCodes] (
+    [JobCode] nvarchar(255) NULL,
+    [JCDesc] nvarchar(255) NULL,
+    [Blocked] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervHistoryHeader] (
+    [DocumentType] int NULL,
+    [DocumentNumber] nvarchar(255) NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [DocumentDate] datetime NULL,
+    [OrderNumber] nvarchar(255) NULL,
+    [SalesmanCode] nvarchar(255) NULL,
+    [Message01] nvarchar(255) NULL,
+    [Message02] nvarchar(255) NULL,
+    [Message03] nvarchar(255) NULL,
+    [Terms] int NULL,
+    [CurrencyCode] int NULL,
+    [ExchangeRate] decimal(19,4) NULL,
+    [DiscountPercent] decimal(19,4) NULL,
+    [Total] decimal(19,4) NULL,
+    [FCurrTotal] decimal(19,4) NULL,
+    [TotalTax] decimal(19,4) NULL,
+    [FCurrTotalTax] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervHistoryLines] (
+    [UserID] int NULL,
+    [DocumentType] int NULL,
+    [DocumentNumber] nvarchar(255) NULL,
+    [ItemCode] nvarchar(255) NULL,
+    [SearchType] int NULL,
+    [DDate] datetime NULL,
+    [UnitUsed] nvarchar(255) NULL,
+    [TaxType] int NULL,
+    [DiscountPercentage] decimal(19,4) NULL,
+    [Description] nvarchar(255) NULL,
+    [CostPrice] decimal(19,4) NULL,
+    [Qty] decimal(19,4) NULL,
+    [UnitPrice] decimal(19,4) NULL,
+    [InclusivePrice] decimal(19,4) NULL,
+    [FCurrUnitPrice] decimal(19,4) NULL,
+    [FCurrInclPrice] decimal(19,4) NULL,
+    [TaxAmt] decimal(19,4) NULL,
+    [FCurrTaxAmount] decimal(19,4) NULL,
+    [DiscountAmount] decimal(19,4) NULL,
+    [FCDiscountAmount] decimal(19,4) NULL,
+    [CostCode] nvarchar(255) NULL,
+    [Physical] int NULL,
+    [LinkNum] int NULL,
+    [MultiStore] nvarchar(255) NULL,
+    [LinkDocumentType] int NULL,
+    [QtyLeft] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervLedgerTransactions] (
+    [GDC] nvarchar(255) NULL,
+    [AccNumber] nvarchar(255) NULL,
+    [CurrCode] int NULL,
+    [PPeriod] int NULL,
+    [DDate] datetime NULL,
+    [Refrence] nvarchar(255) NULL,
+    [Amount] decimal(19,4) NULL,
+    [CurrAmt] decimal(19,4) NULL,
+    [Description] nvarchar(255) NULL,
+    [TransactionID] int NULL,
+    [AutoNumber] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervOpenItem] (
+    [DC] nvarchar(255) NULL,
+    [CSCode] nvarchar(255) NULL,
+    [MatchRef] nvarchar(255) NULL,
+    [BatchID] int NULL,
+    [PPeriod] int NULL,
+    [dDate] datetime NULL,
+    [Ref] nvarchar(255) NULL,
+    [Amount] decimal(19,4) NULL,
+    [CurrAmt] decimal(19,4) NULL
 )
 GO
 

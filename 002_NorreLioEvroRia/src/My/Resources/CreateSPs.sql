@@ -1,0 +1,3 @@
+-- The data importer's procedures (prDataImporter_LedgerMaster ... prDataImporter_OpenItem) read the
+-- source package's own tables, whose layout is not in the program's code; none is made here, so
+-- each fetch reports that its procedure is missing.
