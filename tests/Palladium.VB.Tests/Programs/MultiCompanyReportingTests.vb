@@ -79,6 +79,40 @@ Namespace Programs
             End Using
         End Sub
 
+        ''' <summary>A company with its financial years and the usual account legend.</summary>
+        Private Function CreateCompanyWithYear(ByVal strYearStarts As String, ByVal strYearEnds As String) As String
+            Return New SqlConnectionStringBuilder(server.CreateCompany(
+                "INSERT INTO tblCompany (strName, dteYearStarts, dteYearEnds, dteLYStarted, dteLYEnded) VALUES ('Co', '" & strYearStarts & "', '" & strYearEnds & "', '2023-03-01', '2024-02-29')",
+                "INSERT INTO tblAccountsLegend (intAccType, intGLNumberFrom, intGLNumberTo) VALUES (1, 10000000, 19999999), (2, 20000000, 29999999), (3, 30000000, 39999999), (4, 40000000, 49999999), (5, 50000000, 59999999)")).InitialCatalog.Substring(5)
+        End Function
+
+        <Fact>
+        Public Sub AgedAnalysisTakesTheCompaniesSharedYearAndAnotherYearIsRefused()
+            Dim strFirst As String = CreateCompanyWithYear("2024-03-01", "2025-02-28")
+            Dim strSecond As String = CreateCompanyWithYear("2024-03-01", "2025-02-28")
+            Dim strOther As String = CreateCompanyWithYear("2024-01-01", "2024-12-31")
+            Using frm As frmMCR = SignIn(server.CreateCompany())
+                frm.txtTitle.Text = "Group"
+                For Each item As ListViewItem In frm.lvwCompanies.Items
+                    item.Checked = item.Text = strFirst Or item.Text = strSecond
+                Next
+                DialogPlay.Play(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.lnkSummaryAged, {EventArgs.Empty}),
+                                Function(dlg) False)
+                Using frmSet As frmRptAgedSet = Application.OpenForms.OfType(Of frmRptAgedSet)().Single()
+                    Assert.Equal(#2/28/2025#, frmSet.dtpAsAt.Value.Date)
+                    Assert.Equal(#3/1/2023#, frmSet.dtpAsAt.MinDate.Date)
+                    Assert.True(frmSet.OK_Button.Enabled)
+                End Using
+
+                ' The dates every report setup reads refuse a company whose year is another.
+                For Each item As ListViewItem In frm.lvwCompanies.Items
+                    If item.Text = strOther Then item.Checked = True
+                Next
+                Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New clMultiDates)
+                Assert.EndsWith("year end is different from other companies.", ex.Message)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
