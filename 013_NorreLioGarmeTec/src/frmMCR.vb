@@ -229,7 +229,7 @@ Public Class frmMCR
             MessageBox.Show("Please enter a report title to continue.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        Dim frm As New frmRptAgedSet
+        Dim frm As New frmRptGLAgedSet
         frm.Show(Me)
     End Sub
 

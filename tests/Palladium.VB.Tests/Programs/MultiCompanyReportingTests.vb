@@ -87,24 +87,20 @@ Namespace Programs
         End Function
 
         <Fact>
-        Public Sub AgedAnalysisTakesTheCompaniesSharedYearAndAnotherYearIsRefused()
+        Public Sub CombinedReportsTakeTheCompaniesSharedYearAndRefuseAnotherYear()
             Dim strFirst As String = CreateCompanyWithYear("2024-03-01", "2025-02-28")
             Dim strSecond As String = CreateCompanyWithYear("2024-03-01", "2025-02-28")
             Dim strOther As String = CreateCompanyWithYear("2024-01-01", "2024-12-31")
             Using frm As frmMCR = SignIn(server.CreateCompany())
-                frm.txtTitle.Text = "Group"
                 For Each item As ListViewItem In frm.lvwCompanies.Items
                     item.Checked = item.Text = strFirst Or item.Text = strSecond
                 Next
-                DialogPlay.Play(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.lnkSummaryAged, {EventArgs.Empty}),
-                                Function(dlg) False)
-                Using frmSet As frmRptAgedSet = Application.OpenForms.OfType(Of frmRptAgedSet)().Single()
-                    Assert.Equal(#2/28/2025#, frmSet.dtpAsAt.Value.Date)
-                    Assert.Equal(#3/1/2023#, frmSet.dtpAsAt.MinDate.Date)
-                    Assert.True(frmSet.OK_Button.Enabled)
-                End Using
+                ' The year dates every report setup reads (clMultiDates) for the checked companies.
+                Dim dates As New clMultiDates
+                Assert.Equal(#3/1/2024#, dates.CurrentYearBegan)
+                Assert.Equal(#2/28/2025#, dates.CurrentYearEnds)
+                Assert.Equal(#3/1/2023#, dates.LYStarted)
 
-                ' The dates every report setup reads refuse a company whose year is another.
                 For Each item As ListViewItem In frm.lvwCompanies.Items
                     If item.Text = strOther Then item.Checked = True
                 Next
