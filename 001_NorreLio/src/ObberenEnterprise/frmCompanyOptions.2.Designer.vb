@@ -69,8 +69,5 @@ Partial Class frmCompanyOptions
     Friend WithEvents chkCenterBM As System.Windows.Forms.CheckBox
     Friend WithEvents chkBinLocations As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox106 As System.Windows.Forms.GroupBox
-	Friend WithEvents gbObberenFTP As System.Windows.Forms.GroupBox
-    Friend WithEvents txtObberenFTPPath As System.Windows.Forms.TextBox
-    Friend WithEvents lblObberenFTPPath As System.Windows.Forms.Label
 End Class
 End Namespace

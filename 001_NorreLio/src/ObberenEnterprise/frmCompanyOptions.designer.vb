@@ -1222,7 +1222,7 @@ Partial Class frmCompanyOptions
         Me.GroupBox106.Controls.Add(Me.grpBagSizes)
         Me.GroupBox106.Controls.Add(Me.gbXMLNumbers)
         Me.GroupBox106.Controls.Add(Me.gbPromtekFTP)
-        Me.GroupBox106.Controls.Add(Me.gbObberenFTP)
+        Me.GroupBox106.Controls.Add(Me.gbPalladiumFTP)
         Me.GroupBox106.Controls.Add(Me.Label289)
         Me.GroupBox106.Controls.Add(Me.txtCompCode)
         Me.GroupBox106.Controls.Add(Me.txtPrompLocation)

@@ -81,6 +81,22 @@ Public Class clEncryption
 
     End Function
 
+    ''' <summary>
+    ''' Reverses uEncryptString with the same key: the text it was given, "" for none.
+    ''' </summary>
+    Public Function uDecryptString(ByVal vstrTextToBeDecrypted As String, ByVal vstrEncryptionKey As String) As String
+        If String.IsNullOrEmpty(vstrTextToBeDecrypted) Then Return ""
+        Dim byteInitializationVector() As Byte = {&H79, &HF1, &HA, &H1, &H84, &H4A, &HB, &H27, &HFF, &H5B, &H2D, &H4E, &HE, &HD3, &H16, &H3E}
+        vstrEncryptionKey = Left(vstrEncryptionKey & StrDup(32, "X"), 32)
+        Dim RJ As RijndaelManaged = New RijndaelManaged
+        RJ.Mode = CipherMode.CFB
+        Using MS As New MemoryStream(System.Convert.FromBase64String(vstrTextToBeDecrypted)),
+              CS As New CryptoStream(MS, RJ.CreateDecryptor(System.Text.Encoding.ASCII.GetBytes(vstrEncryptionKey), byteInitializationVector), CryptoStreamMode.Read),
+              SR As New StreamReader(CS, System.Text.Encoding.ASCII)
+            Return SR.ReadToEnd
+        End Using
+    End Function
+
     Private Function StripNullCharacters(ByVal vstrStringWithNulls As String) As String
 
         ' Dimension variables

@@ -148,11 +148,6 @@ Partial Public Class frmCompanyOptions
     ''' in. A Boolean field starts False until code sets it.
     ''' </summary>
 
-    ''' <summary>
-    ''' These two separate ToolTip references are declared on one line. Each is Nothing until an
-    ''' instance is assigned, and neither one is ToolTip1.
-    ''' </summary>
-    Private ttPayMaxValues As ToolTip, ttRecMaxValues As ToolTip
 
     ' encryption object
 

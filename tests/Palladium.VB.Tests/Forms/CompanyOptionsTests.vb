@@ -1,0 +1,69 @@
+' 001's company options (frmCompanyOptions) through its own load and save, against a company
+' database made by CreateDB and InstallCompany on the SQL Server stand-in. (The control panel's
+' Options item opens the WPF CompanyOptions window; nothing in 001 opens this form.)
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.PalladiumEnterprise
+Imports NorreLio.PalladiumEnterprise.PalladiumCASSBAS
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class CompanyOptionsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        ''' <summary>
+        ''' A changed option is saved and shown again; saving rewrites the document numbering from
+        ''' what the form loaded, so the next invoice number stays as it was.
+        ''' </summary>
+        <Fact>
+        Public Sub ChangedOptionIsSavedAndShownAgainAndNumberingIsKept()
+            Dim strCompany As String = server.CreateCompany()
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Call New CASSBAS(cn, "InstallCompany").RunScript()
+                ' The save reads the stored depreciation method, which the sample row leaves empty (#34).
+                Using cmd As New SqlCommand("INSERT INTO tblLastIDs (lngInvNumber) VALUES (1000); UPDATE tblCoOpts SET intDepreciationCalculationMethod = 0", cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString = strCompany
+
+            Using frm As New frmCompanyOptions
+                frm.Show()
+                Assert.Equal(1001D, frm.nudInvoices.Value)
+                ' What the sample company leaves unset and the save asks for (#34).
+                frm.chkDisableSMS.Checked = False
+                frm.chkDisablePOS.Checked = False
+                frm.optPOSEQuantityOnly.Checked = True
+                frm.optPayCodeConFreeFormat.Checked = True
+                frm.optRecCodeConFreeFormat.Checked = True
+                frm.nudP3.Value = 120
+                DialogPlay.Play(AddressOf frm.OK_Button.PerformClick, Function(dialog As Form) False)
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT CAST(intPayPeriod3 AS nvarchar(10)) + '|' + CAST(lngInvNumber AS nvarchar(20)) FROM tblCoOpts, tblLastIDs", cn)
+                    Assert.Equal("120|1000", CStr(cmd.ExecuteScalar()))
+                End Using
+            End Using
+
+            Using frm As New frmCompanyOptions
+                frm.Show()
+                Assert.Equal(120D, frm.nudP3.Value)
+                frm.Close()
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
