@@ -26,6 +26,21 @@ namespace Palladium.ViewModels
 
         }
 
+        /// <summary>The activity a screen loaded (LoadCRMActivity) and the copy it edits.</summary>
+        public System.Data.DataTable dtLoadedActivity { get; set; }
+
+        public System.Data.DataTable dtActivityInfo { get; set; }
+
+        /// <summary>
+        /// The CRM activity <paramref name="id"/> as a table of its fields, with no row when it
+        /// belongs to another customer than <paramref name="customerCode"/>.
+        /// </summary>
+        public System.Data.DataTable LoadCRMActivity(long id, string customerCode)
+        {
+            var activities = new CRMActivityDB().GetActivityListByIDCRM(id, Palladium.Common.Shared.SystemVariables.UserName).Result;
+            return Palladium.Common.Helpers.CommonFunctions.ToDataTable(activities.Where(a => string.Equals(a.CustomerNumber, customerCode, StringComparison.OrdinalIgnoreCase)));
+        }
+
         /// <summary>
         /// On any failure the error is shown in a dialog and 0 is returned, which callers read the
         /// same as no CRM records.

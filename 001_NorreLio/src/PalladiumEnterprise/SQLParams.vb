@@ -66,6 +66,12 @@ Public Class clFormDocSets
         End Get
     End Property
 
+    ''' <summary>tblFormsDocs.intType of a document's forms: the receipt (10) and its copy (11).</summary>
+    Public Enum Report
+        RC = 10
+        RCCopy = 11
+    End Enum
+
     Default Public ReadOnly Property Item(ByVal Name As String, ByVal Type As Integer) As cFormDocs
         Get
             For i As Integer = 0 To InnerList.Count - 1

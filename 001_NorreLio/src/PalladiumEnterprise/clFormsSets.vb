@@ -350,6 +350,10 @@ Friend Class clFormsSets
         GlobalSet
         LocalSet
     End Enum
+    ''' <summary>The document kinds of tblFormsDocs.intType a form's sets are listed by (receipts are 10).</summary>
+    Friend Enum [Module]
+        RC = 10
+    End Enum
 #Region "Constructor"
     ''' <summary>
     ''' Loads the global row, this machine's local row and this machine's printer row, in that

@@ -540,7 +540,7 @@ Partial Public Class frmReceipts
                 'Show the dialog window
                 If oTaxDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     For llngIndex = 0 To oTaxLineTemp.Count - 1
-                        oTaxLineTemp.DetailLine(llngIndex).EnterTaxAmount = oTaxDialog.flxTaxLine(llngIndex + 1, 6)
+                        oTaxLineTemp.DetailLine(llngIndex).EnterTaxAmount = oTaxDialog.flxTaxLine(CInt(llngIndex + 1), 6)
                     Next llngIndex
 
                     ' The total is replaced only when the edited line is valid.

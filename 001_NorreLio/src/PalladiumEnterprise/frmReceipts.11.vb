@@ -81,7 +81,7 @@ Partial Public Class frmReceipts
     Private Sub btnCRM_Click(sender As Object, e As EventArgs) Handles btnCRM.Click
         Try
 
-            Dim window = New Palladium.Views.CRM.CRMDashboard(crmWinDBCallViewModel.GetCRMActivtiyViewModelForDashboard(txtCustNumber.Text, 0))
+            Dim window = New Global.Palladium.Views.CRM.CRMDashboard(crmWinDBCallViewModel.GetCRMActivtiyViewModelForDashboard(txtCustNumber.Text, 0))
             window.ShowDialog()
             GetCRMActivityDetails(txtCustNumber.Text)
         Catch ex As Exception

@@ -28,7 +28,7 @@ Partial Public Class frmReceipts
 
             ' Activated runs each time the form regains focus, so the paperclip icon is refreshed
             ' after attachments are added elsewhere.
-            General.SetExistingFiles(Me.strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(Me.strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
 
 
 
@@ -68,8 +68,8 @@ Partial Public Class frmReceipts
 
                 Dim oDoc As New Global.Palladium.DAL.Document
                 oDoc.strDocumentNumber = Me.strTempGuid
-                Dim _Docs As List(Of Document) = oDal.Documents_Search(oDoc)
-                For Each objDoc As Document In _Docs
+                Dim _Docs As List(Of Global.Palladium.DAL.Document) = oDal.Documents_Search(oDoc)
+                For Each objDoc As Global.Palladium.DAL.Document In _Docs
 
                     'this is just a temp guid so don't zip up file attachments
                     oDal.Documents_Delete(objDoc.lngDocumentID.Value)

@@ -35,7 +35,7 @@ Partial Public Class frmReceipts
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents btnCRM As ToolStripButton
     Friend WithEvents cboDocForm As ComboBox
     Friend WithEvents chkDocFormAll As CheckBox

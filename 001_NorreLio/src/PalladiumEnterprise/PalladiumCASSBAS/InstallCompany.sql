@@ -499,11 +499,15 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 9, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 13, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('2400', 'VAT Output', 2, 1, 15, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkDeposit, bitIsLinkedAccount) VALUES ('2100', 'Customer Deposits', 2, 1, 14, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkREarnings, bitIsLinkedAccount) VALUES ('3000', 'Retained Earnings', 3, 1, 27, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkCEarnings, bitIsLinkedAccount) VALUES ('3100', 'Current Earnings', 3, 1, 28, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('4000', 'Sales', 4, 1, 30, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkSalesDisc, bitIsLinkedAccount) VALUES ('6100', 'Sales Discounts', 5, 1, 36, 'ZAR', 1, 1);
+-- Customers pay in cash into the bank account (the receipts' Paid By list).
+INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Cash', 'Cash', '1000', 0, 0, 1);
 GO
 
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
