@@ -4,6 +4,7 @@
 Imports System.Collections.ObjectModel
 Imports System.Data.Odbc
 Imports System.Data.SqlClient
+Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -136,6 +137,26 @@ Namespace Programs
             Assert.Equal(1, Count(strCompany, "SELECT COUNT(*) FROM tblUtilityPervHistoryHeader WHERE DocumentNumber = 'IN000102'"))
             Assert.Equal(1, Count(strCompany, "SELECT COUNT(*) FROM tblUtilityPervHistoryHeader"))
             Assert.Equal(1, Count(strCompany, "SELECT COUNT(*) FROM tblUtilityPervOpenItem"))
+        End Sub
+
+        <Fact>
+        Public Sub APartTheSourceCannotGiveIsReportedAndTheOthersArrive()
+            MakeSource()
+            Using cnSource As New OdbcConnection("DSN=PastelTest")
+                cnSource.Open()
+                Call New OdbcCommand("DROP TABLE CostCodes", cnSource).ExecuteNonQuery()
+            End Using
+            Dim strCompany As String = server.CreateCompany()
+            Using frm As frmDataTransfer = OpenWizard(strCompany)
+                frm.cboConnectionTypes.SelectedIndex = 1
+                frm.btnTest.PerformClick()
+                Dim lstMessages As List(Of String) = Transfer(frm)
+                Assert.StartsWith("Data Import Completed With Errors:", lstMessages.Single())
+                Assert.Contains("CostCodes: ", lstMessages.Single())
+                Assert.Equal("19 - Projects (0)", frm.chkTransfer23.Text)
+                Assert.Equal(Color.Red, frm.chkTransfer23.ForeColor)
+            End Using
+            Assert.Equal(2, Count(strCompany, "SELECT COUNT(*) FROM tblUtilityPervInventory"))
         End Sub
 
     End Class
