@@ -8,7 +8,6 @@ Partial Friend Class frmPurchases
     Inherits System.Windows.Forms.Form
 
 #Region " Declarations "
-    Private strVendCurrencyCode As String               ' Vendor's Currency Code
     Private blnAdjustingRQ As Boolean                   ' Indicates whether a requisition is being adjusted
     Private oAuthorizeTracking As clAuthorizeTracking
     Private blnRecordInProgress As Boolean
