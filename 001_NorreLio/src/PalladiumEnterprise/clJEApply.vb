@@ -10,7 +10,7 @@ Public Class clJEApplied : Inherits CollectionBase
 
     End Sub
 
-    Default Public ReadOnly Property JEApplied(ByVal Index As Integer) As clJEApply
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As clJEApply
 
         Get
             Return CType(InnerList.Item(Index), clJEApply)
