@@ -4323,6 +4323,7 @@ CREATE TABLE [dbo].[tblInvAdjDocDTSerial] (
     [intLineNo] int NULL,
     [intSerialLotType] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngBinId] bigint NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblInvAdjDocDTSerial] PRIMARY KEY ([lngID])
@@ -4356,6 +4357,7 @@ CREATE TABLE [dbo].[tblInvAsmDocDTSerial] (
     [intLineNo] int NULL,
     [lngBinID] bigint NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [bitComponents] bit NULL DEFAULT 0
 )
 GO
@@ -4531,6 +4533,7 @@ CREATE TABLE [dbo].[tblInvIssReqDocDTSerial] (
     [strInvIssReqDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblInvIssReqDocDTSerial] PRIMARY KEY ([lngID])
 )
@@ -4755,6 +4758,7 @@ CREATE TABLE [dbo].[tblInvoiceDocDTSerial] (
     [strInvDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [intSerialLotType] int NULL,
     [lngBinId] bigint NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0
@@ -4916,6 +4920,7 @@ CREATE TABLE [dbo].[tblInvoiceDocPDTSerial] (
     [strInvPDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [intSerialLotType] int NULL,
     [lngBinId] bigint NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0
@@ -6882,6 +6887,7 @@ CREATE TABLE [dbo].[tblOrderDocDTSerial] (
     [strOrdDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblOrderDocDTSerial] PRIMARY KEY ([lngID])
 )
@@ -6981,6 +6987,7 @@ CREATE TABLE [dbo].[tblOrderDocPDTSerial] (
     [intLineNo] int NULL,
     [intSerialLotType] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblOrderDocPDTSerial] PRIMARY KEY ([lngID])
 )
@@ -7064,6 +7071,7 @@ CREATE TABLE [dbo].[tblOrderDocPGDTSerial] (
     [intSerialLotType] int NULL,
     [lngBinID] bigint NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0,
     CONSTRAINT [PK_tblOrderDocPGDTSerial] PRIMARY KEY ([lngID])
