@@ -71,6 +71,18 @@ Partial Public Class frmInvPricelist
         End If
     End Sub
 
+    ''' <summary>New starts a date range after the list's last one; Edit changes the selected range.</summary>
+    Private Sub btnNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNew.Click
+        tsDetails.Tag = "New"
+        RefreshDetails(LastUpdatedDateforPricelist())
+    End Sub
+
+    Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
+        If flxValueBased.RowSel < 1 Then Exit Sub
+        tsDetails.Tag = "Edit"
+        RefreshDetails(Nothing)
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
         ' Tag is "Cancel" only while RefreshDetails runs and is then cleared. A later save

@@ -469,7 +469,7 @@ Partial Public Class frmInvPricelist
         Return decTaxRate
     End Function
 
-    Private Sub frmInvPricelist_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmInvPricelist_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Deletion runs only when the dialog closes with Cancel and the list was created in this
         ' session.
         If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then

@@ -189,8 +189,10 @@ Partial Public Class frmInvPricelist
     End Function
 #End Region
 
-    Private Sub frmInvPricelist_Load(sender As Object, e As EventArgs)
+    Private Sub frmInvPricelist_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         cboDirection.SelectedIndex = 0
+        ' Opened with no price list named (as the Inventory panel opens it), the card makes a new one.
+        If strSelectedPriceList Is Nothing AndAlso txtItem.Text.Length = 0 Then bNew = True
         ' The search mode is set from PL_InvSortDescription before GoodToGo runs.
         If Not PL_InvSortDescription Then
             optSearchNumber.Checked = True

@@ -147,19 +147,5 @@ Public Class ClPurchasePrice
 
 End Class
 
-Public Class ClPricelistDetails
-    Public Pricelist As String
-    Public PricelistType As Integer
-    Public SellingPrice As Decimal
-    Public MarkupPer As Decimal
-    Public RoundPrice As Integer
-    Public IsUpdateSellingPrice As Boolean
-    Public IsOnlySellingPriceIncrease As Boolean
-    Public SellFromStock As Decimal
-    Public PriceBaseId As Guid
-    Public IsPriceIncl As Boolean
-    Public TaxRate As Decimal
-    Public uidLinkPricelisId As Guid
-End Class
 
 End Namespace
