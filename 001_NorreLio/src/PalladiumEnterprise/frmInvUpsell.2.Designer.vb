@@ -16,6 +16,7 @@ Partial Class frmInvUpsell
     End Sub
 
     'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -145,6 +146,7 @@ End Sub
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents cmdSelectAllItems As System.Windows.Forms.Button
+    Friend WithEvents flxUpsellItems As C1.Win.C1FlexGrid.C1FlexGrid
 
 End Class
 End Namespace
