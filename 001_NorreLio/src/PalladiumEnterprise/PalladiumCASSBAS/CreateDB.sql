@@ -4345,6 +4345,7 @@ CREATE TABLE [dbo].[tblInvAdjDocDTSerial] (
     [intLineNo] int NULL,
     [intSerialLotType] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngBinId] bigint NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblInvAdjDocDTSerial] PRIMARY KEY ([lngID])
@@ -4378,6 +4379,7 @@ CREATE TABLE [dbo].[tblInvAsmDocDTSerial] (
     [intLineNo] int NULL,
     [lngBinID] bigint NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [bitComponents] bit NULL DEFAULT 0
 )
 GO
@@ -4553,6 +4555,7 @@ CREATE TABLE [dbo].[tblInvIssReqDocDTSerial] (
     [strInvIssReqDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblInvIssReqDocDTSerial] PRIMARY KEY ([lngID])
 )
@@ -4777,6 +4780,7 @@ CREATE TABLE [dbo].[tblInvoiceDocDTSerial] (
     [strInvDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [intSerialLotType] int NULL,
     [lngBinId] bigint NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0
@@ -4938,6 +4942,7 @@ CREATE TABLE [dbo].[tblInvoiceDocPDTSerial] (
     [strInvPDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [intSerialLotType] int NULL,
     [lngBinId] bigint NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0
@@ -6904,6 +6909,7 @@ CREATE TABLE [dbo].[tblOrderDocDTSerial] (
     [strOrdDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblOrderDocDTSerial] PRIMARY KEY ([lngID])
 )
@@ -7003,6 +7009,7 @@ CREATE TABLE [dbo].[tblOrderDocPDTSerial] (
     [intLineNo] int NULL,
     [intSerialLotType] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblOrderDocPDTSerial] PRIMARY KEY ([lngID])
 )
@@ -7086,6 +7093,7 @@ CREATE TABLE [dbo].[tblOrderDocPGDTSerial] (
     [intSerialLotType] int NULL,
     [lngBinID] bigint NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0,
     CONSTRAINT [PK_tblOrderDocPGDTSerial] PRIMARY KEY ([lngID])
