@@ -20,7 +20,7 @@ Module mdlEncryptDecrypt
                 Return result
             End If
 
-            result = EncryptionHelper.DecryptString(strEncryptedData, Palladium.Common.Shared.SystemVariables.PL_EncryptKey)
+            result = EncryptionHelper.DecryptString(strEncryptedData, Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKey)
 
         Catch ex As System.Exception
             mdlErrorHandling.HandleError(ex)
@@ -39,7 +39,7 @@ Module mdlEncryptDecrypt
                 Return String.Empty
             End If
 
-            Return EncryptionHelper.EncryptString(strDataToEncrypt, Palladium.Common.Shared.SystemVariables.PL_EncryptKey)
+            Return EncryptionHelper.EncryptString(strDataToEncrypt, Global.Palladium.Common.Shared.SystemVariables.PL_EncryptKey)
 
         Catch ex As System.Exception
             mdlErrorHandling.HandleError(ex)
@@ -61,7 +61,7 @@ Module mdlEncryptDecrypt
                 Return result
             End If
 
-            result = EncryptionHelper.DecryptString(strEncryptedData, Palladium.Common.Shared.SystemVariables.EmailPassword_EncryptKey)
+            result = EncryptionHelper.DecryptString(strEncryptedData, Global.Palladium.Common.Shared.SystemVariables.EmailPassword_EncryptKey)
 
         Catch ex As System.Exception
             mdlErrorHandling.HandleError(ex)
@@ -84,7 +84,7 @@ Module mdlEncryptDecrypt
                 Return result
             End If
 
-            result = EncryptionHelper.EncryptString(strDataToEncrypt, Palladium.Common.Shared.SystemVariables.EmailPassword_EncryptKey)
+            result = EncryptionHelper.EncryptString(strDataToEncrypt, Global.Palladium.Common.Shared.SystemVariables.EmailPassword_EncryptKey)
 
         Catch ex As System.Exception
             mdlErrorHandling.HandleError(ex)

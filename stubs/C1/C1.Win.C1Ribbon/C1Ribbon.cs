@@ -22,6 +22,7 @@ namespace C1.Win.C1Ribbon
     public class C1RibbonForm : Form
     {
         public VisualStyle VisualStyle { get; set; }
+        public VisualStyle VisualStyleHolder { get; set; }
     }
 
     public class C1Ribbon : Control, ISupportInitialize

@@ -1,5 +1,5 @@
 // Stand-in for ComponentOne C1.Win.Olap / C1.Olap (C1OlapPanel, C1OlapEngine, C1OlapField,
-// C1OlapFilter, C1OlapGrid, C1OlapChart, C1OlapPrintDocument and their enums), written from 001's
+// C1OlapFilter, C1OlapGrid, C1OlapChart, C1OlapPrintDocument, C1OlapPrintPreviewDialog and their enums), written from 001's
 // pivot form (frmBusinessIntelligence) and clExportReports. The engine takes the panel's
 // DataTable, keeps the rows its field filters show, groups them by the row fields and column
 // fields and sums the value fields; the grid (a C1FlexGrid) and the chart (a C1Chart) show that
@@ -261,7 +261,7 @@ namespace C1.Win.Olap
 
     /// <summary>The pivot panel: the field list (check a field to show it: numbers as values,
     /// others as rows) over the engine that the grid and chart show.</summary>
-    public class C1OlapPanel : Control
+    public class C1OlapPanel : Control, ISupportInitialize
     {
         private readonly CheckedListBox _list = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true, IntegralHeight = false };
         private object _dataSource;
@@ -269,8 +269,12 @@ namespace C1.Win.Olap
         private ShowTotals _rows = ShowTotals.GrandTotals, _cols = ShowTotals.GrandTotals;
         private bool _showZeros = true;
 
+        public void BeginInit() { }
+        public void EndInit() { }
+
         public C1OlapPanel()
         {
+            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
             OlapEngine = new C1OlapEngine();
             OlapEngine.Updated += (s, e) => { FillList(); ViewDefinitionChanged?.Invoke(this, EventArgs.Empty); Updated?.Invoke(this, EventArgs.Empty); };
             _list.ItemCheck += ListItemCheck;
@@ -424,6 +428,9 @@ namespace C1.Win.Olap
     }
 
     /// <summary>Prints the pivot grid (and chart) as pages: header, picture, footer.</summary>
+    /// <summary>The print preview of a C1OlapPrintDocument.</summary>
+    public class C1OlapPrintPreviewDialog : PrintPreviewDialog { }
+
     public class C1OlapPrintDocument : PrintDocument
     {
         private int _page;
