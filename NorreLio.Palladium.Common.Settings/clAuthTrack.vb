@@ -34,6 +34,10 @@ Public Class clAuthTrack
         Adjust = 12
     End Enum
 
+    Public Enum enAuthType
+        ARChangeSalesPerson = mEntEnums.ChangeType.SalesPerson
+    End Enum
+
     ''' <summary>The document type (an AuthType number).</summary>
     Public Property DocType As Integer
     ''' <summary>The kind of change (a ChangeType number).</summary>

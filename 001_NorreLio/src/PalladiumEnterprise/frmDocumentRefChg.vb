@@ -85,11 +85,11 @@ Public Class frmDocumentRefChg
                 cboSalesPerson.Tag = cboSalesPerson.SelectedIndex
 299:
                 Dim oAuthTrack As New clAuthTrack()
-                oAuthTrack.DocType = NorreLio.PalladiumEnterprise.mEnums.AuthType.RefChg
+                oAuthTrack.DocType = mEnums.AuthType.RefChg
                 oAuthTrack.Adjust = True
                 oAuthTrack.AuthUserName = frmAuth.lvwUsers.SelectedItems.Item(0).Text
                 oAuthTrack.UserName = mSystemVariables.PL_oCurrentUser.UserName
-                oAuthTrack.ChangeType = cAuthTrack.enAuthType.ARChangeSalesPerson
+                oAuthTrack.ChangeType = clAuthTrack.enAuthType.ARChangeSalesPerson
                 If Len(frmAuth.cboAuthReason.Text) > 0 Then oAuthTrack.ReasonCode = frmAuth.cboAuthReason.Text
                 ' oAuthorizeTracking must be assigned before the salesperson can change, or this
                 ' step fails into the error dialog.
