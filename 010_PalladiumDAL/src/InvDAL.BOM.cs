@@ -94,6 +94,26 @@ namespace Palladium.DAL
 
         [DataMember(IsRequired = false)]
         public bool bitProductionBin { get; set; }
+
+        /// <summary>The lot held in this bin, which the serial/lot dialog matches its lot rows by.</summary>
+        [DataMember(IsRequired = false)]
+        public string strLot { get; set; }
+
+        /// <summary>The stock-transaction packing line the lot came in on (the serial/lot grid's column 17).</summary>
+        [DataMember(IsRequired = false)]
+        public long lngInvStockTransPackingLineId { get; set; }
+
+        /// <summary>Whether the user may use this bin (IsAllowEditing), as the sales form reads it.</summary>
+        public bool? HasAccess { get { return IsAllowEditing; } }
+
+        /// <summary>The sales form's name for the location (strLocName).</summary>
+        public string strWarehouseCode { get { return strLocName; } set { strLocName = value; } }
+
+        /// <summary>The sales form's name for the bin code (strBinCode).</summary>
+        public string strBinEntryNumber { get { return strBinCode; } set { strBinCode = value; } }
+
+        /// <summary>The sales form's name for the bin id (lngBinId).</summary>
+        public long lngBinNo { get { return lngBinId; } set { lngBinId = value; } }
     }
 
     /// <summary>
