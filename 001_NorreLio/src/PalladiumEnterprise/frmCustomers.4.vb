@@ -16,7 +16,11 @@ Partial Public Class frmCustomers
     Private Shared ReadOnly EnquiryDays() As String = {"Mon", "Tue", "Wed", "Thu", "Fri", "Sat", "Sun"}
     Private Shared ReadOnly EnquiryDayNames() As String = {"Monday", "Tuesday", "Wednesday", "Thursday", "Friday", "Saturday", "Sunday"}
 
+    ''' <summary>The company options the save's e-invoicing (ESD) check reads, loaded as the card loads its own.</summary>
+    Public DefaultOptions As CoOptEntity = New CoOptEntity()
+
     Private Sub frmCustomers_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        DefaultOptions = New CommonAccessDB().GetDefaultNotesForVB
         iPageSize = 100
         RefreshForm(True)
     End Sub

@@ -1,6 +1,6 @@
 ' Starts the SQL Server stand-in (stubs/SqlServer) on a free loopback port with a fresh data folder
-' and makes company databases on it with the program's CreateDB script, for the tests that go
-' through the settings and tax code's own SQL.
+' and makes company databases on it with the program's CreateDB script (and the sample company as
+' the program installs it), for the tests that go through the settings and tax code's own SQL.
 Imports System.Data.SqlClient
 Imports System.Diagnostics
 Imports System.IO
@@ -69,6 +69,27 @@ Namespace Settings
                     Using cmd As New SqlCommand(strBatch, cn)
                         cmd.ExecuteNonQuery()
                     End Using
+                Next
+            End Using
+            Return ConnectionString(strName)
+        End Function
+
+        ''' <summary>
+        ''' A company as the program makes the sample company (frmMain's start): the database, then its
+        ''' own scripts run by CASSBAS, CreateDB and InstallCompany; returns its connection string.
+        ''' </summary>
+        Public Function CreateSampleCompany() As String
+            Dim strName As String = "paldbVBSample" & Interlocked.Increment(intDatabases)
+            Using cn As New SqlConnection(ConnectionString("master"))
+                cn.Open()
+                Using cmd As New SqlCommand("CREATE DATABASE [" & strName & "]", cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Using cn As New SqlConnection(ConnectionString(strName))
+                cn.Open()
+                For Each strScript As String In {"CreateDB", "InstallCompany"}
+                    Call New Global.NorreLio.PalladiumEnterprise.PalladiumCASSBAS.CASSBAS(cn, strScript).RunScript()
                 Next
             End Using
             Return ConnectionString(strName)

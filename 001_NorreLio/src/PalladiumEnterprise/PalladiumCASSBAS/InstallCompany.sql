@@ -27,6 +27,9 @@ INSERT INTO tblCoOptsN VALUES ('Province', 'Postal', 'Reg No.', 'Cheque', 'Custo
     'PROFIT AFTER TAX', 'PROFIT BEFORE TAX', 'GROSS PROFIT', 'OPERATING PROFIT', 'City', 0, 'Buyer', GETDATE());
 INSERT INTO tblPOSOpts (bitDisablePOS, bitAllowDisc, bitAllowAcctSales, bitAllowReturns, bitAllowVoids, intPOSPrcOpts, bitCashMode, bitAllowCheque, bitAllowCC, bitAllowGC, bitAutoPrint, bitPOSAIBC, strPosPricelist, bitUsePosPricelist)
 VALUES (0, 1, 1, 1, 1, 3, 0, 1, 1, 1, 1, 0, '', 0);
+INSERT INTO tblLastIDs (lngInvNumber, lngSONumber, lngQuoteNumber, lngPINumber, lngPONumber, lngRCNumber, lngDPNumber, lngJENumber, lngCNNumber, lngDNNumber, lngRQNumber, lngQuSysNumber, lngGVNumber, lngTKNumber, lngSHNumber, lngMSNumber,
+    lngCRNumber, lngRFQNumber, lngPSNumber, lngDANumber, lngWONumber, lngJBNumber, lngWPNumber, lngIWONumber, lngPYNumber, lngCBNumber, lngPRONumber, lngBMNumber, lngBMINumber, lngATNumber, lngRXNumber, lngOXNumber)
+VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0);
 GO
 
 INSERT INTO tblUsers (strUserName, strName, strCellNumber, strEmail, strPassword, uID, dteCreated, blnIsLockedOut, blnMustChange)
@@ -506,6 +509,10 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
 GO
 
+INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, decSettleDisc, intSettleDays, intSettleCalcBy, intStatCalculated, bitCOD, bitDefCustomers, bitDefVendors, intTermType, intCalCalcBy, intISMonths, bitIsHP)
+VALUES ('30 Days', 2, 30, 0, 0, 0, 0, 0, 0, 1, 1, 0, 0, 0, 0);
+INSERT INTO tblCustomerCat (strCustCategory, strDesc, bitInactive, dteSystemDate) VALUES ('GENERAL', 'General', 0, GETDATE());
+INSERT INTO tblPriceData (strPricelist, strDesc, bitInactive, bitPriceIncl, dteLastUpdated) VALUES ('REGULAR', 'Regular', 0, 0, GETDATE());
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
 VALUES ('Cash Customer', 'Cash Customer', '', 'Cape Town', '', '', 'ZAR', 'ZA', '1100', 0, 0, '2026-01-01');
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
