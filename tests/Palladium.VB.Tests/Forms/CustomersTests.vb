@@ -39,7 +39,7 @@ Namespace Forms
                             Dim card As frmCustomer = DirectCast(dialog, frmCustomer)
                             card.txtCustomerName.Text = "Harbour Foods"
                             card.txtCustNumber.Text = ""
-                            blnRefused = Not card.cmdOk.Enabled
+                            blnRefused = Not card.cmdOk.Enabled AndAlso card.lblRequired.Text.EndsWith("Number Required")
                             card.txtCustNumber.Text = "HARBOUR"
                             blnSaved = True
                             card.cmdOk.PerformClick()
