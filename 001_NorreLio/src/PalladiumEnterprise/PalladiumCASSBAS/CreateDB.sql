@@ -1081,7 +1081,7 @@ CREATE TABLE [dbo].[tblSMSControl] (
     [strSMSUser] nvarchar(255) NULL,
     [strSMSPwd] nvarchar(255) NULL,
     [bitDisable] bit NULL DEFAULT 0,
-    [lngReceiveID] bigint NULL,
+    [lngReceiveID] bigint NULL DEFAULT 0,
     [strProvider] nvarchar(100) NULL,
     [strSender] nvarchar(100) NULL,
     [strCountryTelCode] nvarchar(100) NULL
