@@ -3885,17 +3885,27 @@ CREATE TABLE [dbo].[tblDepositsA] (
 )
 GO
 
+-- A deposit slip's counted cash, in the column order frmDepositSlips reads it (SELECT *).
 CREATE TABLE [dbo].[tblDepositsCA] (
+    [strDepDocID] nvarchar(100) NULL,
+    [intQuantity] int NULL,
+    [strDenomName] nvarchar(255) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [intLineNum] int NULL,
+    [decDemon] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
-    [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strDepDocID] nvarchar(100) NULL
+    [decExchange] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
+-- A deposit slip's cheques, in the column order frmDepositSlips reads them (SELECT *).
 CREATE TABLE [dbo].[tblDepositsCK] (
+    [strDepDocID] nvarchar(100) NULL,
+    [strChequeNo] nvarchar(500) NULL,
+    [strDrawer] nvarchar(500) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strDepDocID] nvarchar(100) NULL,
     [lngCustPayID] bigint NULL
 )
 GO
