@@ -70,6 +70,37 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub DeleteRefusesAnAccountWithPostingsOrALinkAndRemovesAnUnusedOne()
+            Dim strCompany As String = CreateSampleCompany(server,
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitUsed) VALUES ('1060', 'Petty Cash', 1, 1, 1, 'ZAR', 1), ('1070', 'Spare Cash', 1, 1, 1, 'ZAR', 0)")
+            Dim lstErrors As New List(Of String)
+            Using main As New frmMain, frm As New frmAccounts
+                mSystemVariables.MainForm = main
+                frm.Show()
+                For Each strAccount As String In {"1000", "1060", "1070"} ' linked bank, posted to, unused
+                    frm.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = strAccount).Selected = True
+                    DialogPlay.Play(Sub() frm.btnDelete.PerformClick(),
+                        Function(dlg)
+                            If TypeOf dlg Is frmErrorDialog Then
+                                lstErrors.Add(strAccount)
+                                dlg.DialogResult = DialogResult.OK
+                                Return True
+                            End If
+                            If Not dlg.GetType().Name.Contains("MessageBox") Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                Next
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal({"1000", "1060"}, lstErrors.ToArray())
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT COUNT(*) FROM tblAccounts WHERE intGLNumber IN ('1000', '1060', '1070')", cn)
+                cn.Open()
+                Assert.Equal(2, CInt(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
