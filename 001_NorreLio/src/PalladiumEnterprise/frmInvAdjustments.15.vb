@@ -13,7 +13,7 @@ Partial Public Class frmInvAdjustments
         Dim lineNo As Integer
 
         ' This runs outside the Try, so a failure here is not handled by this method's Catch.
-        Call SetExistingFiles(DocNumber, mSysVariables.PL_CurrentConnectionString, Me.btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Call General.SetExistingFiles(DocNumber, mSysVariables.PL_CurrentConnectionString, Me.btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
 
         Try
             Dim isReversed As Boolean = False

@@ -142,6 +142,7 @@ Namespace NorreLio.PalladiumEnterprise
 #Region "Values passed between forms"
 
         Friend lastclicked As Integer
+        Friend CreatorUser As String = ""
         Friend TempBool As Boolean
         Friend PL_Setuptype As String = ""
         Friend PL_NeworEdit As String = ""

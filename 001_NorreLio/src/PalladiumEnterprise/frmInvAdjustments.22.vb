@@ -1,0 +1,215 @@
+Imports NorreLio.Palladium.Common.Settings
+Imports Palladium.Common.Helpers
+
+Namespace NorreLio.PalladiumEnterprise
+Partial Public Class frmInvAdjustments
+    Inherits System.Windows.Forms.Form
+
+#Region "Grid Columns"
+
+    ''' <summary>
+    ''' Columns of flxAdjustment by the names LoadDocument and the budget checks read, at the
+    ''' positions the rest of the form reads by number (1 part, 4 quantity, 7 unit cost, 13
+    ''' extended cost, 14 serial status, 15 serial flag, 20 bin id, 22 bin, 24 to 27 stock levels).
+    ''' </summary>
+    Private Enum ColAcc
+        ReqLineNo = 0
+        PartNumber = 1
+        DocNumber = 2
+        IssuedQty = 3
+        ImpactQty = 4
+        OriginalAmount = 5
+        BinNumber = 6
+        UOMCost = 7
+        CurrentQty = 8
+        CurrentUnit = 9
+        NewUnit = 10
+        CurrentValue = 11
+        NewValue = 12
+        ExtendedCost = 13
+        Status = 14
+        SerialNumber = 15
+        QtyRemaining = 16
+        NotOptional = 17
+        lngBinID = 20
+        BinNo = 22
+        EmployeeName = 23
+        QtyOnHand = 24
+        AvailQty = 25
+        MaxLevel = 26
+        QtyOnOrder = 27
+        QtyRcvd = 28
+        BudgetedQty = 29
+        BudgetFrequency = 30
+        ExistingIssuedQty = 31
+        BudgetedItem = 32
+    End Enum
+
+    ''' <summary>
+    ''' The same grid's columns by the names the XML issue import fills them under.
+    ''' </summary>
+    Private Enum Adjust_Cols
+        strPartNumber = 1
+        strPartDescription = 2
+        dblRequestedQty = 3
+        dblIssueQty = 4
+        dblQty = 5
+        strBin = 6
+        dblUOMConv = 7
+        dblLineCost = 13
+        strSerialUnique = 14
+        bitIsSerialItem = 15
+        bitIsSubAssembly = 16
+        intRowID = 19
+        intBinID = 20
+        strAdjustBin = 22
+        strEmpNumber = 23
+    End Enum
+
+    ''' <summary>
+    ''' The grid's row key that the bin quantities for labels are matched on.
+    ''' </summary>
+    Private Enum GridColumns
+        colPrimaryKeyID = 19
+    End Enum
+
+#End Region
+
+#Region "Record"
+
+    ''' <summary>
+    ''' Records an adjustment: after DataValid, in one transaction, each line moves stock (and,
+    ''' for a revaluation, value only) through clInvEntry, WriteJournalEnrtries posts the journal
+    ''' and the inventory transaction, then the header, lines and centre allocations are written
+    ''' under the next free IAJ number. clInvEntry refuses stock below zero when the company does
+    ''' not allow negative inventory; any error rolls everything back and shows a dialog.
+    ''' </summary>
+    Private Sub FileRecord()
+
+        If AdjustmentType <> mEnums.PL_AdjustmentDocType.InternalAdjustment Then
+            Throw New InvalidUserOperationException("Recording this document type is not available.")
+        End If
+
+        If Not DataValid() Then Exit Sub
+
+        Dim tran As SqlClient.SqlTransaction = Nothing
+
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            tran = cn.BeginTransaction
+
+            ' The number shown when the form opened is only a preview: take the next free one.
+            Dim cmdNumber As New SqlClient.SqlCommand("SELECT ISNULL(MAX(intAdjDocID), 0) + 1 FROM tblInvAdjDoc", cn, tran)
+            lngNextDocNumber = CLng(cmdNumber.ExecuteScalar)
+            lblDocNumber.Text = GetNextDocNumber()
+
+            Dim intDepartment As Integer = 0
+            If cboDepartment.SelectedIndex > 0 AndAlso PL_DepartmentsEnabled Then
+                intDepartment = CInt(Mid$(cboDepartment.Text, 1, 4))
+            End If
+
+            Dim InvEntry As New clInvEntry(tran, clInvEntry.InvEntryType.Adjustments, dtpBuildDate.Value, clInvEntry.eTIMSStockType.Adjustment)
+
+            For i As Integer = 1 To flxAdjustment.Rows.Count - 1
+                Dim decQty As Decimal = CDec(flxAdjustment(i, ColAcc.ImpactQty))
+                If optRevaluation.Checked Then
+                    ' Value only: the difference between the new and the current value.
+                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, 0D, i, True,
+                                 CDec(flxAdjustment(i, ColAcc.NewValue)) - CDec(flxAdjustment(i, ColAcc.CurrentValue)),
+                                 StockRevaluation:=True)
+                ElseIf decQty > 0 Then
+                    ' Stock in comes at the line's cost; stock out leaves at the average cost.
+                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, decQty, i, True, CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
+                Else
+                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, decQty, i)
+                End If
+
+                Dim lngBinID As Long
+                If decQty <> 0 AndAlso Long.TryParse(CStr(flxAdjustment(i, ColAcc.lngBinID)), lngBinID) AndAlso lngBinID > 0 Then
+                    InvEntry.AddBinEntries(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, decQty, i, lngBinID)
+                End If
+            Next
+
+            ' Commits the stock (refusing negative stock when the company forbids it), the
+            ' journal and the inventory transaction; sets lngJournalID.
+            WriteJournalEnrtries(tran, InvEntry, intDepartment)
+
+            ' No column list: the values follow tblInvAdjDoc's column order.
+            Dim cmd As New SqlClient.SqlCommand("INSERT INTO tblInvAdjDoc VALUES (@SQstrAdjDocID,@SQintAdjDocID,@SQlngInvTrackID,@SQlngJourID,@SQdteSystemDate,@SQdteJournalDate,@SQstrUserName,@SQstrLocName,@SQstrComment,@SQintAccount,@SQdecTotal,@SQintDept,@SQstrFileName,@SQbitRevaluation,@SQbitStockCount,@SQbitActual,@SQbitSetQtyZero)", cn, tran)
+            cmd.Parameters.AddWithValue("@SQstrAdjDocID", lblDocNumber.Text)
+            cmd.Parameters.AddWithValue("@SQintAdjDocID", lngNextDocNumber)
+            cmd.Parameters.AddWithValue("@SQlngInvTrackID", InvEntry.InvTrackingID)
+            cmd.Parameters.AddWithValue("@SQlngJourID", lngJournalID)
+            cmd.Parameters.AddWithValue("@SQdteSystemDate", Date.Today)
+            cmd.Parameters.AddWithValue("@SQdteJournalDate", dtpBuildDate.Value)
+            cmd.Parameters.AddWithValue("@SQstrUserName", PL_oCurrentUser.UserName)
+            cmd.Parameters.AddWithValue("@SQstrLocName", cboLocation.Text)
+            cmd.Parameters.AddWithValue("@SQstrComment", txtComment.Text)
+            cmd.Parameters.AddWithValue("@SQintAccount", GetAccountNumber(txtAcctNumber.Text))
+            cmd.Parameters.AddWithValue("@SQdecTotal", nudTotal.Value)
+            If intDepartment = 0 Then
+                cmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
+            Else
+                cmd.Parameters.AddWithValue("@SQintDept", intDepartment)
+            End If
+            cmd.Parameters.AddWithValue("@SQstrFileName", DBNull.Value)
+            cmd.Parameters.AddWithValue("@SQbitRevaluation", optRevaluation.Checked)
+            cmd.Parameters.AddWithValue("@SQbitStockCount", False)
+            cmd.Parameters.AddWithValue("@SQbitActual", False)
+            cmd.Parameters.AddWithValue("@SQbitSetQtyZero", DBNull.Value)
+            cmd.ExecuteNonQuery()
+
+            For i As Integer = 1 To flxAdjustment.Rows.Count - 1
+                ' No column list: the values follow tblInvAdjDocDT's column order.
+                Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblInvAdjDocDT VALUES (@SQstrAdjDocID,@SQintLineNo,@SQstrPartNumber,@SQdecQty,@SQdecUnitCost,@SQdecAmount,@SQlngBinID,@SQdecOnHand,@SQdecValue,@SQdecNewValue)", cn, tran)
+                Dim lngBinID As Long
+                Long.TryParse(CStr(flxAdjustment(i, ColAcc.lngBinID)), lngBinID)
+                cmdLine.Parameters.AddWithValue("@SQstrAdjDocID", lblDocNumber.Text)
+                cmdLine.Parameters.AddWithValue("@SQintLineNo", i)
+                cmdLine.Parameters.AddWithValue("@SQstrPartNumber", CStr(flxAdjustment(i, ColAcc.PartNumber)))
+                cmdLine.Parameters.AddWithValue("@SQdecQty", CDec(flxAdjustment(i, ColAcc.ImpactQty)))
+                cmdLine.Parameters.AddWithValue("@SQdecUnitCost", CDec(flxAdjustment(i, ColAcc.UOMCost)))
+                cmdLine.Parameters.AddWithValue("@SQdecAmount", CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
+                cmdLine.Parameters.AddWithValue("@SQlngBinID", lngBinID)
+                If optRevaluation.Checked Then
+                    cmdLine.Parameters.AddWithValue("@SQdecOnHand", CDec(flxAdjustment(i, ColAcc.CurrentQty)))
+                    cmdLine.Parameters.AddWithValue("@SQdecValue", CDec(flxAdjustment(i, ColAcc.CurrentValue)))
+                    cmdLine.Parameters.AddWithValue("@SQdecNewValue", CDec(flxAdjustment(i, ColAcc.NewValue)))
+                Else
+                    cmdLine.Parameters.AddWithValue("@SQdecOnHand", 0D)
+                    cmdLine.Parameters.AddWithValue("@SQdecValue", 0D)
+                    cmdLine.Parameters.AddWithValue("@SQdecNewValue", 0D)
+                End If
+                cmdLine.ExecuteNonQuery()
+            Next
+
+            UpdateSerialNumbersIfRequired(tran)
+            WriteCenterEntries(tran, lblDocNumber.Text)
+
+            tran.Commit()
+
+            LockDownAfterRecord()
+
+            If blnAutoCenters Or blnCenterAllocPerc Then
+                blnCenterCalledByAuto = True
+                mnuAdjCenters.PerformClick()
+            End If
+        Catch ex As Exception
+            Try
+                If tran IsNot Nothing Then tran.Rollback()
+            Catch
+            End Try
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+
+    End Sub
+
+#End Region
+
+End Class
+End Namespace
