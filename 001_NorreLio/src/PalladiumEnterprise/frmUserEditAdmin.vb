@@ -187,7 +187,7 @@ Partial Public Class frmUserEditAdmin
     ''' Dim at class level makes this field Private. It stays Nothing until something assigns it, so
     ''' any member access on it before then throws a NullReferenceException.
     ''' </summary>
-    Dim dal As Palladium.DAL.DAL
+    Dim dal As Global.Palladium.DAL.DAL
 
 End Class
 End Namespace

@@ -4,7 +4,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmUserMgr
     Inherits System.Windows.Forms.Form
 
-    Private dal As Palladium.DAL.DAL
+    Private dal As Global.Palladium.DAL.DAL
 
     ''' <summary>
     ''' Adds each set-up general-ledger segment name to the editor's security-segment list, then
@@ -16,7 +16,7 @@ Partial Public Class frmUserMgr
 
             Dim Segments As New Dictionary(Of Integer, String)
 
-            Dim GLSegmentList As List(Of GLSegmentFormatSetup) = dal.GLSegmentFormatSetup_SelectAll()
+            Dim GLSegmentList As List(Of GLSegmentFormatSetup) = objDal.GLSegmentFormatSetup_SelectAll()
             ' With no segment format rows, the list is left untouched and nothing is selected.
             If GLSegmentList.Count > 0 Then
 
