@@ -152,29 +152,42 @@ Partial Public Class frmReceipts
     End Function
 
     ''' <summary>
-    ''' What a hire-purchase customer owes by the receipt date: on a document with a live payment
-    ''' plan, the deposit and the instalments fallen due less what was paid so far; on any other
-    ''' document, what it still owes.
+    ''' What a hire-purchase customer owes by the receipt date on the payment plan last loaded
+    ''' (paymentPlan): the instalments fallen due (the last one at its own amount once the plan has
+    ''' run out), less what was paid on the invoice besides the deposit, plus the interest charged
+    ''' on it (the point of sale's receipts work it out the same way). Nothing is due before the
+    ''' first instalment.
     ''' </summary>
     Private Function HPGetAmountDue() As Decimal
-        Dim decDue As Decimal = 0D
-        For intRow As Integer = 1 To flxReceipts.Rows.Count - 1
-            Dim decOwing As Decimal = ValueOf(flxReceipts(intRow, 8))
-            paymentPlan = New clPaymentPlan
-            RetreivePaymentPlan(Convert.ToString(flxReceipts(intRow, 2)))
-            If paymentPlan.intInstalmentPeriod = 0 Then
-                decDue += decOwing
-                Continue For
-            End If
-            Dim intFallenDue As Integer = Math.Min(paymentPlan.intInstalmentPeriod, CInt(nAccountingPeriodUP(paymentPlan.firstInstallmentDate, dtpDocDate.Value)))
-            Dim decDueByNow As Decimal = paymentPlan.decDeposit + intFallenDue * paymentPlan.decInstalmentAmount
-            If intFallenDue = paymentPlan.intInstalmentPeriod AndAlso intFallenDue > 0 Then
-                decDueByNow += paymentPlan.decLastInstalmentAmount - paymentPlan.decInstalmentAmount
-            End If
-            Dim decPaid As Decimal = paymentPlan.decTotal - decOwing
-            decDue += Math.Min(decOwing, Math.Max(0D, decDueByNow - decPaid))
-        Next
-        Return decDue
+        If paymentPlan Is Nothing Then Return 0D
+        Dim intPeriods As Integer = CInt(nAccountingPeriodUP(paymentPlan.firstInstallmentDate, dtpDocDate.Value))
+        If intPeriods < 1 Then Return 0D
+        Dim decTotalDue As Decimal
+        If intPeriods <= paymentPlan.intInstalmentPeriod Then
+            decTotalDue = intPeriods * paymentPlan.decInstalmentAmount
+        Else
+            decTotalDue = (intPeriods - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
+        End If
+        Dim decPayments As Decimal = 0D
+        Dim decArrears As Decimal = 0D
+        Dim blnOpened As Boolean = cn.State <> ConnectionState.Open
+        Try
+            If blnOpened Then cn.Open()
+            Dim cmd As New SqlCommand("SELECT ISNULL(SUM(CASE WHEN D.lngCustPayID IS NOT NULL THEN -D.decAmount ELSE 0 END), 0), ISNULL(SUM(CASE WHEN D.dteIntDate IS NOT NULL THEN D.decAmount ELSE 0 END), 0) " &
+                                      "FROM tblCustTransDT D INNER JOIN tblCustTrans T ON T.lngCustTrID = D.lngCustTrID WHERE T.strCustName = @SQCustName AND T.strInvDocID = @SQInvDocID AND D.dteJournalDate <= @SQDate AND D.bitReversed = 0", cn)
+            cmd.Parameters.AddWithValue("@SQCustName", txtCustNumber.Text)
+            cmd.Parameters.AddWithValue("@SQInvDocID", If(paymentPlan.strInvoiceNr, ""))
+            cmd.Parameters.AddWithValue("@SQDate", dtpDocDate.Value)
+            Using rdr As SqlDataReader = cmd.ExecuteReader()
+                If rdr.Read() Then
+                    decPayments = CDec(rdr(0))
+                    decArrears = CDec(rdr(1))
+                End If
+            End Using
+        Finally
+            If blnOpened AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        Return decTotalDue - (decPayments - paymentPlan.decDeposit) + decArrears
     End Function
 
 #End Region

@@ -120,6 +120,37 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub ReversedReceiptLeavesTheInvoiceOwingAgain()
+            Dim strCompany As String = CreateSample()
+            mSystemVariables.PL_oCurrentUser.ARReceiptsReversal = True
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Dim frm As frmReceipts = OpenReceipts("Blue Bay Traders")
+                Try
+                    frm.nudReceiptAmt.Value = 115
+                    Edit(frm.flxReceipts, 1, 12, "115")
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal({"0.00"}, Rows(strCompany, "SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+                    ' The reversal asks for its date (the receipt's own) and posts the correcting journal.
+                    DialogPlay.Play(Sub() frm.btnReverse.PerformClick(),
+                                    Function(dlg)
+                                        If Not TypeOf dlg Is frmReversal Then Return False
+                                        dlg.DialogResult = DialogResult.OK
+                                        Return True
+                                    End Function)
+                Finally
+                    frm.Dispose()
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+
+            Assert.Equal({"115.00"}, Rows(strCompany, "SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+            Assert.Equal({"False"}, Rows(strCompany, "SELECT bitSettled FROM tblCustTrans WHERE lngCustTrID = 1"))
+            Assert.Empty(Rows(strCompany, "SELECT lngCustPayID FROM tblCustPay"))
+            Assert.Equal({"1000|0.00", "1100|0.00"}, Rows(strCompany, "SELECT intGLNumber, decBalance FROM tblAccounts WHERE intGLNumber IN ('1000', '1100') ORDER BY intGLNumber"))
+        End Sub
+
+        <Fact>
         Public Sub UnallocatedReceiptIsRefusedAndWhatIsLeftRecordsAsADepositThatSettlesTheInvoice()
             Dim strCompany As String = CreateSample()
             Using main As New frmMain
