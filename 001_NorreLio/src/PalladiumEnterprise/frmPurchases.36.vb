@@ -126,14 +126,6 @@ Partial Friend Class frmPurchases
 
 End Class
 
-Public Class frmItemWeightList
-    Public partNumber As String
-    Public partDescription As String
-    Public Weight As Decimal
-    Public Volumetric As Decimal
-    Public Unit As String
-End Class
-
 Public Class ClPurchasePrice
     Friend PriceList As String
     Friend SellingPrice As Decimal
