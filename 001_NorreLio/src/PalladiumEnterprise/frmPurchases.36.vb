@@ -126,14 +126,6 @@ Partial Friend Class frmPurchases
 
 End Class
 
-Public Class frmItemWeightList
-    Public partNumber As String
-    Public partDescription As String
-    Public Weight As Decimal
-    Public Volumetric As Decimal
-    Public Unit As String
-End Class
-
 Public Class ClPurchasePrice
     Friend PriceList As String
     Friend SellingPrice As Decimal
@@ -147,19 +139,5 @@ Public Class ClPurchasePrice
 
 End Class
 
-Public Class ClPricelistDetails
-    Public Pricelist As String
-    Public PricelistType As Integer
-    Public SellingPrice As Decimal
-    Public MarkupPer As Decimal
-    Public RoundPrice As Integer
-    Public IsUpdateSellingPrice As Boolean
-    Public IsOnlySellingPriceIncrease As Boolean
-    Public SellFromStock As Decimal
-    Public PriceBaseId As Guid
-    Public IsPriceIncl As Boolean
-    Public TaxRate As Decimal
-    Public uidLinkPricelisId As Guid
-End Class
 
 End Namespace

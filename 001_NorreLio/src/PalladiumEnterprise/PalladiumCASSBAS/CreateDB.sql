@@ -659,6 +659,20 @@ CREATE TABLE [dbo].[tblDBHist] (
 )
 GO
 
+-- The version of the company's data, read by position by the multi-company reporting tool (013):
+-- the year version in the third column, the product (9 Premium) in the fifth.
+CREATE TABLE [dbo].[tblVersion] (
+    [strVersion] nvarchar(50) NULL,
+    [dteUpdated] datetime NULL,
+    [intYearVersion] int NULL,
+    [intRevision] int NULL,
+    [intProductID] int NULL
+)
+GO
+
+INSERT INTO [dbo].[tblVersion] ([strVersion], [dteUpdated], [intYearVersion], [intRevision], [intProductID]) VALUES (N'2023.9', GETDATE(), 2023, 0, 9)
+GO
+
 CREATE TABLE [dbo].[tblHistoryOn] (
     [blnHistoryOn] bit NULL DEFAULT 0
 )
@@ -702,23 +716,24 @@ CREATE TABLE [dbo].[tblCoOptsN] (
 GO
 
 -- In the order of frmCompanyOptions' positional INSERT (261 values); the options it cannot fill, which other forms read, follow as computed columns.
+-- Defaults: what the options screen saves for a new company (its controls' first settings), else the first value of the enum the code compares with.
 CREATE TABLE [dbo].[tblCoOpts] (
     [bitReadReceipt] bit NULL DEFAULT 0,
     [bitHighPriority] bit NULL DEFAULT 0,
     [bitSendDirect] bit NULL DEFAULT 0,
-    [intRecPeriod1] int NULL,
-    [intRecPeriod2] int NULL,
-    [intRecPeriod3] int NULL,
-    [intPayPeriod1] int NULL,
-    [intPayPeriod2] int NULL,
-    [intPayPeriod3] int NULL,
+    [intRecPeriod1] int NULL DEFAULT 30,
+    [intRecPeriod2] int NULL DEFAULT 60,
+    [intRecPeriod3] int NULL DEFAULT 90,
+    [intPayPeriod1] int NULL DEFAULT 30,
+    [intPayPeriod2] int NULL DEFAULT 60,
+    [intPayPeriod3] int NULL DEFAULT 90,
     [strAutoINV] nvarchar(100) NULL,
     [strAutoSO] nvarchar(100) NULL,
     [strAutoQU] nvarchar(100) NULL,
     [strAutoPI] nvarchar(100) NULL,
     [strAutoPO] nvarchar(100) NULL,
-    [intReqPay] int NULL,
-    [intReqRec] int NULL,
+    [intReqPay] int NULL DEFAULT 10,
+    [intReqRec] int NULL DEFAULT 10,
     [bitTransFuture] bit NULL DEFAULT 0,
     [bitSessionFuture] bit NULL DEFAULT 0,
     [bitSMSAuto] bit NULL DEFAULT 0,
@@ -730,15 +745,15 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [strAutoSMSInv] nvarchar(100) NULL,
     [bitInvRec] bit NULL DEFAULT 0,
     [bitInvPay] bit NULL DEFAULT 0,
-    [intCashStatus] int NULL,
+    [intCashStatus] int NULL DEFAULT 0,
     [bitNegInv] bit NULL DEFAULT 0,
-    [intRefChk] int NULL,
-    [intRefReq] int NULL,
+    [intRefChk] int NULL DEFAULT 0,
+    [intRefReq] int NULL DEFAULT 0,
     [bitSortInvDesc] bit NULL DEFAULT 0,
     [strAutoRQ] nvarchar(100) NULL,
     [bitUseCredit] bit NULL DEFAULT 0,
-    [decCreditAmt] decimal(19,4) NULL DEFAULT 0,
-    [bitSendOutlook] bit NULL DEFAULT 0,
+    [decCreditAmt] decimal(19,4) NULL DEFAULT 100000,
+    [bitSendOutlook] bit NULL DEFAULT 1,
     [strEmailFrom] nvarchar(255) NULL,
     [strSMTP] nvarchar(100) NULL,
     [bitSMTPAuth] bit NULL DEFAULT 0,
@@ -750,37 +765,37 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitPCPurch] bit NULL DEFAULT 0,
     [bitJELinked] bit NULL DEFAULT 0,
     [bitInvSessOnly] bit NULL DEFAULT 0,
-    [decRecIntRate] decimal(19,4) NULL DEFAULT 0,
+    [decRecIntRate] decimal(19,4) NULL DEFAULT 21,
     [bitBlockDesc] bit NULL DEFAULT 0,
     [bitBlockUnit] bit NULL DEFAULT 0,
     [bitQSUseMarkup] bit NULL DEFAULT 0,
-    [decQSPct] decimal(19,4) NULL DEFAULT 0,
+    [decQSPct] decimal(19,4) NULL DEFAULT 21,
     [bitBlockDescP] bit NULL DEFAULT 0,
     [bitBlockUnitP] bit NULL DEFAULT 0,
-    [intGLMode] nvarchar(50) NULL,
-    [intSpellMode] int NULL,
-    [intProcessDocs] int NULL,
+    [intGLMode] nvarchar(50) NULL DEFAULT '1',
+    [intSpellMode] int NULL DEFAULT 0,
+    [intProcessDocs] int NULL DEFAULT 0,
     [bitCreditRequestActive] bit NULL DEFAULT 0,
-    [intProcessDocsP] int NULL,
+    [intProcessDocsP] int NULL DEFAULT 0,
     [bitAutoApplyCreditNotes] bit NULL DEFAULT 0,
     [bitUDFinCat] bit NULL DEFAULT 0,
-    [intCNReasonReq] int NULL,
+    [intCNReasonReq] int NULL DEFAULT 0,
     [bitVendStockCodes] bit NULL DEFAULT 0,
-    [intSalesPersonReq] int NULL,
+    [intSalesPersonReq] int NULL DEFAULT 0,
     [bitItemNumConvActive] bit NULL DEFAULT 0,
-    [intPDepartmentReq] int NULL,
-    [intRDepartmentReq] int NULL,
+    [intPDepartmentReq] int NULL DEFAULT 0,
+    [intRDepartmentReq] int NULL DEFAULT 0,
     [bitARSplitPmtOnCOD] bit NULL DEFAULT 0,
-    [intAPPartDeliveries] int NULL,
-    [intAPOverReceiving] int NULL,
+    [intAPPartDeliveries] int NULL DEFAULT 0,
+    [intAPOverReceiving] int NULL DEFAULT 0,
     [bitBlockOrigInvReprint] bit NULL DEFAULT 0,
     [bitGRVBlindReceive] bit NULL DEFAULT 0,
-    [intAPRefChk] int NULL,
-    [intAPRefReq] int NULL,
+    [intAPRefChk] int NULL DEFAULT 0,
+    [intAPRefReq] int NULL DEFAULT 0,
     [bitARAutoPrintInv] bit NULL DEFAULT 0,
-    [intAPAuthReq] int NULL,
-    [intARAuthReq] int NULL,
-    [intPOSAuthReq] int NULL,
+    [intAPAuthReq] int NULL DEFAULT 0,
+    [intARAuthReq] int NULL DEFAULT 0,
+    [intPOSAuthReq] int NULL DEFAULT 0,
     [bitDSValidateDailySales] bit NULL DEFAULT 0,
     [bitARClearDocs] bit NULL DEFAULT 0,
     [bitAPClearDocs] bit NULL DEFAULT 0,
@@ -788,8 +803,8 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitWHAutoPrintInv] bit NULL DEFAULT 0,
     [bitDSAutoPrintInv] bit NULL DEFAULT 0,
     [bitStockTakeMethod] bit NULL DEFAULT 0,
-    [intARCreateReturn] int NULL,
-    [intAPCreateReturn] int NULL,
+    [intARCreateReturn] int NULL DEFAULT 0,
+    [intAPCreateReturn] int NULL DEFAULT 0,
     [bitARAllowProcessTotal] bit NULL DEFAULT 0,
     [bitAPAllowProcessTotal] bit NULL DEFAULT 0,
     [bitPCRecPayJnl] bit NULL DEFAULT 0,
@@ -798,21 +813,21 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitProjPurch] bit NULL DEFAULT 0,
     [bitProjGRV] bit NULL DEFAULT 0,
     [bitProjAllowPostInactive] bit NULL DEFAULT 0,
-    [intDefUpdateBank] int NULL,
+    [intDefUpdateBank] int NULL DEFAULT 0,
     [bitProjRecPayJnl] bit NULL DEFAULT 0,
     [bitAPPmtRequiresApprovals] bit NULL DEFAULT 0,
     [bitCurrencyHasDecimal] bit NULL DEFAULT 0,
-    [intBlockOnOverdueINV] int NULL,
+    [intBlockOnOverdueINV] int NULL DEFAULT 0,
     [bitFHQRequireApproval] bit NULL DEFAULT 0,
-    [intRecCodeConvention] int NULL,
-    [intRecCodeConSeg1CharCount] int NULL,
+    [intRecCodeConvention] int NULL DEFAULT 0,
+    [intRecCodeConSeg1CharCount] int NULL DEFAULT 0,
     [strRecCodeConSeg1CharType] nvarchar(100) NULL,
-    [intRecCodeConSeg2CharCount] int NULL,
+    [intRecCodeConSeg2CharCount] int NULL DEFAULT 0,
     [strRecCodeConSeg2CharType] nvarchar(100) NULL,
-    [intPayCodeConvention] int NULL,
-    [intPayCodeConSeg1CharCount] int NULL,
+    [intPayCodeConvention] int NULL DEFAULT 0,
+    [intPayCodeConSeg1CharCount] int NULL DEFAULT 0,
     [strPayCodeConSeg1CharType] nvarchar(100) NULL,
-    [intPayCodeConSeg2CharCount] int NULL,
+    [intPayCodeConSeg2CharCount] int NULL DEFAULT 0,
     [strPayCodeConSeg2CharType] nvarchar(100) NULL,
     [strFHQPricelist] nvarchar(100) NULL,
     [bitWithholdingTaxAR] bit NULL DEFAULT 0,
@@ -824,8 +839,8 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitInvAdjustWHTransferCost] bit NULL DEFAULT 0,
     [bitProjJournal] bit NULL DEFAULT 0,
     [bitInvImgOnCR] bit NULL DEFAULT 0,
-    [intReportTimeout] int NULL,
-    [intReportTimeoutVPN] int NULL,
+    [intReportTimeout] int NULL DEFAULT 90,
+    [intReportTimeoutVPN] int NULL DEFAULT 120,
     [bitAutoInvokeGRV] bit NULL DEFAULT 0,
     [bitPCAllocPerc] bit NULL DEFAULT 0,
     [bitARIncludeOpenOrdersInCreditLimit] bit NULL DEFAULT 0,
@@ -834,7 +849,7 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitInvImgOnPO] bit NULL DEFAULT 0,
     [bitInvImgOnPQ] bit NULL DEFAULT 0,
     [bitDisableAirtime] bit NULL DEFAULT 0,
-    [intAirProvider] int NULL,
+    [intAirProvider] int NULL DEFAULT 0,
     [strAirURL] nvarchar(100) NULL,
     [strAirAccNo] nvarchar(100) NULL,
     [strAirUsername] nvarchar(100) NULL,
@@ -842,7 +857,7 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [strAirKey] nvarchar(100) NULL,
     [bitInvLotsOverUnder] bit NULL DEFAULT 0,
     [bitSMTPRequireSSL] bit NULL DEFAULT 0,
-    [intSMTPPort] int NULL,
+    [intSMTPPort] int NULL DEFAULT 25,
     [bitInvExtDescOnSI] bit NULL DEFAULT 0,
     [bitInvExtDescOnSO] bit NULL DEFAULT 0,
     [bitInvExtDescOnSQ] bit NULL DEFAULT 0,
@@ -860,10 +875,10 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitPOSEnableUDF] bit NULL DEFAULT 0,
     [bitPOSEnableUpsell] bit NULL DEFAULT 0,
     [bitARCompoundedInt] bit NULL DEFAULT 0,
-    [intGPCalcInvLevel] int NULL,
-    [intGPCalcLPP] int NULL,
-    [intOverCreditLimit] int NULL,
-    [intBlockOnOverdueORD] int NULL,
+    [intGPCalcInvLevel] int NULL DEFAULT 0,
+    [intGPCalcLPP] int NULL DEFAULT 0,
+    [intOverCreditLimit] int NULL DEFAULT 0,
+    [intBlockOnOverdueORD] int NULL DEFAULT 0,
     [bitBlockOnOverdueORDConvert] bit NULL DEFAULT 0,
     [bitOverCreditLimitConvert] bit NULL DEFAULT 0,
     [decCreditBlockSILimit] decimal(19,4) NULL DEFAULT 0,
@@ -880,15 +895,15 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitAddSignature] bit NULL DEFAULT 0,
     [bitNonIntegrated] bit NULL DEFAULT 0,
     [bitNonIntegratedChanged] bit NULL DEFAULT 0,
-    [intDecimalQuantity] int NULL,
+    [intDecimalQuantity] int NULL DEFAULT 0,
     [bitManScaleRead] bit NULL DEFAULT 0,
     [strManScaleFolder] nvarchar(100) NULL,
     [bitManOverUnder] bit NULL DEFAULT 0,
-    [intManAuthReq] int NULL,
+    [intManAuthReq] int NULL DEFAULT 0,
     [bitAPToMDaP] bit NULL DEFAULT 0,
     [bitWHAutoPrintPT] bit NULL DEFAULT 0,
     [bitWHAutoIssuePT] bit NULL DEFAULT 0,
-    [intGLRPJDepartmentReq] nvarchar(50) NULL,
+    [intGLRPJDepartmentReq] nvarchar(50) NULL DEFAULT '0',
     [bitPCInvIssReq] bit NULL DEFAULT 0,
     [bitProjInvAdj] bit NULL DEFAULT 0,
     [bitProjInvIssReq] bit NULL DEFAULT 0,
@@ -905,13 +920,13 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitPurchCostVar] bit NULL DEFAULT 0,
     [bitWarnPurchOver] bit NULL DEFAULT 0,
     [decWarnPurchOverPerc] decimal(19,4) NULL DEFAULT 0,
-    [intSOUnavailable] int NULL,
-    [decDimensionFactor] decimal(19,4) NULL DEFAULT 0,
+    [intSOUnavailable] int NULL DEFAULT 0,
+    [decDimensionFactor] decimal(19,4) NULL DEFAULT 1,
     [bitActivateProcessingDocument] bit NULL DEFAULT 0,
-    [intDepreciationCalculationMethod] int NULL,
+    [intDepreciationCalculationMethod] int NULL DEFAULT 0,
     [strDimUnitOfMeasure] nvarchar(100) NULL,
     [strGLAccountSegment] nvarchar(255) NULL,
-    [intBlockOverCreditLimitINV] int NULL,
+    [intBlockOverCreditLimitINV] int NULL DEFAULT 0,
     [decBlockOverCreditLimitINV] decimal(19,4) NULL DEFAULT 0,
     [decBlockOverCreditLimitSO] decimal(19,4) NULL DEFAULT 0,
     [bitProjInvRepack] bit NULL DEFAULT 0,
@@ -919,12 +934,12 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [blnPROApprovalsPR] bit NULL DEFAULT 0,
     [bitCustStockCodes] bit NULL DEFAULT 0,
     [decSSPPercentage] decimal(19,4) NULL DEFAULT 0,
-    [intSSPMargMark] int NULL,
-    [intSSPUpdate] int NULL,
-    [intSSPRound] int NULL,
+    [intSSPMargMark] int NULL DEFAULT 0,
+    [intSSPUpdate] int NULL DEFAULT 0,
+    [intSSPRound] int NULL DEFAULT 0,
     [bitARReceiptsOnSalesOrder] bit NULL DEFAULT 0,
     [bitARDropShipments] bit NULL DEFAULT 0,
-    [intAccrualProcess] int NULL,
+    [intAccrualProcess] int NULL DEFAULT 0,
     [bitCenterBM] bit NULL DEFAULT 0,
     [bitProjBM] bit NULL DEFAULT 0,
     [bitManPromtekRead] bit NULL DEFAULT 0,
@@ -937,8 +952,8 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [strPromtekFTPPath] nvarchar(255) NULL,
     [strPromtekFTPUserID] nvarchar(255) NULL,
     [strPromtekFTPPassword] nvarchar(255) NULL,
-    [intCBDefaultItem] int NULL,
-    [intARConfirmDelDtOnSaleDoc] int NULL,
+    [intCBDefaultItem] int NULL DEFAULT 1,
+    [intARConfirmDelDtOnSaleDoc] int NULL DEFAULT 0,
     [bitARDeliveryAdvice] bit NULL DEFAULT 0,
     [strManPromtekBinLoc] nvarchar(100) NULL,
     [bitPODRequired] bit NULL DEFAULT 0,
@@ -957,12 +972,12 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitAllowControlAccAP] bit NULL DEFAULT 0,
     [bitESDEanbled] bit NULL DEFAULT 0,
     [strESDCountry] nvarchar(100) NULL,
-    [intAppPassword] int NULL,
+    [intAppPassword] int NULL DEFAULT 0,
     [strAppPassword] nvarchar(100) NULL,
     [bitOAuthEnable] bit NULL DEFAULT 0,
     [blnUsePOApprovals] bit NULL DEFAULT 0,
-    [intUserTrackingActivate] int NULL,
-    [dteUpdated] datetime NULL,
+    [intUserTrackingActivate] int NULL DEFAULT 1,
+    [dteUpdated] datetime NULL DEFAULT GETDATE(),
     [bitTrackBudgetsonPurchaseRequisitions] bit NULL DEFAULT 0,
     [bitBlockOrigReceiptReprint] AS (CAST(0 AS bit)),
     [bitBranchTransferDefaultMethod] AS (CAST(0 AS bit)),
@@ -993,7 +1008,7 @@ CREATE TABLE [dbo].[tblPOSOpts] (
     [bitAllowAcctSales] bit NULL DEFAULT 0,
     [bitAllowReturns] bit NULL DEFAULT 0,
     [bitAllowVoids] bit NULL DEFAULT 0,
-    [intPOSPrcOpts] int NULL,
+    [intPOSPrcOpts] int NULL DEFAULT 0,
     [bitCashMode] bit NULL DEFAULT 0,
     [strCustName] nvarchar(255) NULL,
     [bitWarn] bit NULL DEFAULT 0,
@@ -1006,20 +1021,20 @@ CREATE TABLE [dbo].[tblPOSOpts] (
     [bitAutoPrint] bit NULL DEFAULT 0,
     [bitEmbeddedEnabled] bit NULL DEFAULT 0,
     [strEmbFlag] nvarchar(100) NULL,
-    [intEmbBarSt] int NULL,
-    [intEmbBarEnd] int NULL,
-    [intEmbType] int NULL,
-    [intEmbQtySt] int NULL,
-    [intEmbQtyEnd] int NULL,
-    [intEmbQtyDec] int NULL,
-    [intEmbPriceSt] int NULL,
-    [intEmbPriceEnd] int NULL,
-    [intEmbPriceDec] int NULL,
+    [intEmbBarSt] int NULL DEFAULT 0,
+    [intEmbBarEnd] int NULL DEFAULT 0,
+    [intEmbType] int NULL DEFAULT 0,
+    [intEmbQtySt] int NULL DEFAULT 0,
+    [intEmbQtyEnd] int NULL DEFAULT 0,
+    [intEmbQtyDec] int NULL DEFAULT 0,
+    [intEmbPriceSt] int NULL DEFAULT 0,
+    [intEmbPriceEnd] int NULL DEFAULT 0,
+    [intEmbPriceDec] int NULL DEFAULT 0,
     [bitDCRounding] bit NULL DEFAULT 0,
     [decDCRounding] decimal(19,4) NULL DEFAULT 0,
-    [intRefReq] int NULL,
-    [intProcessingMode] int NULL,
-    [intCNReasonReq] int NULL,
+    [intRefReq] int NULL DEFAULT 0,
+    [intProcessingMode] int NULL DEFAULT 0,
+    [intCNReasonReq] int NULL DEFAULT 0,
     [bitReturnsRequireInvoice] bit NULL DEFAULT 0,
     [bitTouchscreenPOS] bit NULL DEFAULT 0,
     [bitPOSAIBC] bit NULL DEFAULT 0,
@@ -1033,7 +1048,7 @@ CREATE TABLE [dbo].[tblPOSOpts] (
     [strERPUser] nvarchar(100) NULL,
     [strERPPassword] nvarchar(100) NULL,
     [dteLastUpdatedSynchTime] datetime NULL,
-    [intNumberOfHoursFromLastSynch] int NULL
+    [intNumberOfHoursFromLastSynch] int NULL DEFAULT 0
 )
 GO
 
@@ -1080,7 +1095,7 @@ CREATE TABLE [dbo].[tblSMSControl] (
     [strSMSUser] nvarchar(255) NULL,
     [strSMSPwd] nvarchar(255) NULL,
     [bitDisable] bit NULL DEFAULT 0,
-    [lngReceiveID] bigint NULL,
+    [lngReceiveID] bigint NULL DEFAULT 0,
     [strProvider] nvarchar(100) NULL,
     [strSender] nvarchar(100) NULL,
     [strCountryTelCode] nvarchar(100) NULL
@@ -2724,8 +2739,16 @@ CREATE TABLE [dbo].[tblCubeTracking] (
 )
 GO
 
+-- An account's attached files, in the column order frmAccount reads them.
 CREATE TABLE [dbo].[tblAccountF] (
-    [intGLNumber] nvarchar(50) NULL
+    [intGLNumber] nvarchar(50) NULL,
+    [strFileName] nvarchar(255) NULL,
+    [dteModified] datetime NULL,
+    [strType] nvarchar(100) NULL,
+    [intSize] int NULL,
+    [strUserName] nvarchar(255) NULL,
+    [bitEnc] bit NULL DEFAULT 0,
+    [imgFile] varbinary(max) NULL
 )
 GO
 
@@ -3877,17 +3900,27 @@ CREATE TABLE [dbo].[tblDepositsA] (
 )
 GO
 
+-- A deposit slip's counted cash, in the column order frmDepositSlips reads it (SELECT *).
 CREATE TABLE [dbo].[tblDepositsCA] (
+    [strDepDocID] nvarchar(100) NULL,
+    [intQuantity] int NULL,
+    [strDenomName] nvarchar(255) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [intLineNum] int NULL,
+    [decDemon] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
-    [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strDepDocID] nvarchar(100) NULL
+    [decExchange] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
+-- A deposit slip's cheques, in the column order frmDepositSlips reads them (SELECT *).
 CREATE TABLE [dbo].[tblDepositsCK] (
+    [strDepDocID] nvarchar(100) NULL,
+    [strChequeNo] nvarchar(500) NULL,
+    [strDrawer] nvarchar(500) NULL,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strDepDocID] nvarchar(100) NULL,
     [lngCustPayID] bigint NULL
 )
 GO
@@ -4323,6 +4356,7 @@ CREATE TABLE [dbo].[tblInvAdjDocDTSerial] (
     [intLineNo] int NULL,
     [intSerialLotType] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngBinId] bigint NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblInvAdjDocDTSerial] PRIMARY KEY ([lngID])
@@ -4356,6 +4390,7 @@ CREATE TABLE [dbo].[tblInvAsmDocDTSerial] (
     [intLineNo] int NULL,
     [lngBinID] bigint NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [bitComponents] bit NULL DEFAULT 0
 )
 GO
@@ -4531,6 +4566,7 @@ CREATE TABLE [dbo].[tblInvIssReqDocDTSerial] (
     [strInvIssReqDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblInvIssReqDocDTSerial] PRIMARY KEY ([lngID])
 )
@@ -4755,6 +4791,7 @@ CREATE TABLE [dbo].[tblInvoiceDocDTSerial] (
     [strInvDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [intSerialLotType] int NULL,
     [lngBinId] bigint NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0
@@ -4916,6 +4953,7 @@ CREATE TABLE [dbo].[tblInvoiceDocPDTSerial] (
     [strInvPDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [intSerialLotType] int NULL,
     [lngBinId] bigint NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0
@@ -6882,6 +6920,7 @@ CREATE TABLE [dbo].[tblOrderDocDTSerial] (
     [strOrdDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblOrderDocDTSerial] PRIMARY KEY ([lngID])
 )
@@ -6981,6 +7020,7 @@ CREATE TABLE [dbo].[tblOrderDocPDTSerial] (
     [intLineNo] int NULL,
     [intSerialLotType] int NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_tblOrderDocPDTSerial] PRIMARY KEY ([lngID])
 )
@@ -7064,6 +7104,7 @@ CREATE TABLE [dbo].[tblOrderDocPGDTSerial] (
     [intSerialLotType] int NULL,
     [lngBinID] bigint NULL,
     [strSerialNumber] nvarchar(100) NULL,
+    [dteExpiryDate] datetime NULL,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
     [decQty] decimal(19,4) NULL DEFAULT 0,
     CONSTRAINT [PK_tblOrderDocPGDTSerial] PRIMARY KEY ([lngID])
@@ -8258,12 +8299,462 @@ CREATE TABLE [dbo].[tblUtilityCustomers] (
 GO
 
 CREATE TABLE [dbo].[tblUtilityPervCustomerMaster] (
-    [bitEvo] bit NULL DEFAULT 0
+    [bitEvo] bit NULL DEFAULT 0,
+    [Category] int NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [CustomerDesc] nvarchar(255) NULL,
+    [BalanceThis01] decimal(19,4) NULL,
+    [BalanceThis02] decimal(19,4) NULL,
+    [BalanceThis03] decimal(19,4) NULL,
+    [BalanceThis04] decimal(19,4) NULL,
+    [BalanceThis05] decimal(19,4) NULL,
+    [BalanceThis06] decimal(19,4) NULL,
+    [BalanceThis07] decimal(19,4) NULL,
+    [BalanceThis08] decimal(19,4) NULL,
+    [BalanceThis09] decimal(19,4) NULL,
+    [BalanceThis10] decimal(19,4) NULL,
+    [BalanceThis11] decimal(19,4) NULL,
+    [BalanceThis12] decimal(19,4) NULL,
+    [BalanceLast01] decimal(19,4) NULL,
+    [BalanceLast02] decimal(19,4) NULL,
+    [BalanceLast03] decimal(19,4) NULL,
+    [BalanceLast04] decimal(19,4) NULL,
+    [BalanceLast05] decimal(19,4) NULL,
+    [BalanceLast06] decimal(19,4) NULL,
+    [BalanceLast07] decimal(19,4) NULL,
+    [BalanceLast08] decimal(19,4) NULL,
+    [BalanceLast09] decimal(19,4) NULL,
+    [BalanceLast10] decimal(19,4) NULL,
+    [BalanceLast11] decimal(19,4) NULL,
+    [BalanceLast12] decimal(19,4) NULL,
+    [PostAddress01] nvarchar(255) NULL,
+    [PostAddress02] nvarchar(255) NULL,
+    [PostAddress03] nvarchar(255) NULL,
+    [PostAddress04] nvarchar(255) NULL,
+    [PostAddress05] nvarchar(255) NULL,
+    [TaxCode] int NULL,
+    [ExemptRef] nvarchar(255) NULL,
+    [PaymentTerms] int NULL,
+    [LastCrDate] datetime NULL,
+    [Blocked] int NULL,
+    [OpenItem] int NULL,
+    [CurrencyCode] int NULL,
+    [CreditLimit] decimal(19,4) NULL,
+    [CurrBalanceThis01] decimal(19,4) NULL,
+    [CurrBalanceThis02] decimal(19,4) NULL,
+    [CurrBalanceThis03] decimal(19,4) NULL,
+    [CurrBalanceThis04] decimal(19,4) NULL,
+    [CurrBalanceThis05] decimal(19,4) NULL,
+    [CurrBalanceThis06] decimal(19,4) NULL,
+    [CurrBalanceThis07] decimal(19,4) NULL,
+    [CurrBalanceThis08] decimal(19,4) NULL,
+    [CurrBalanceThis09] decimal(19,4) NULL,
+    [CurrBalanceThis10] decimal(19,4) NULL,
+    [CurrBalanceThis11] decimal(19,4) NULL,
+    [CurrBalanceThis12] decimal(19,4) NULL,
+    [CurrBalanceLast01] decimal(19,4) NULL,
+    [CurrBalanceLast02] decimal(19,4) NULL,
+    [CurrBalanceLast03] decimal(19,4) NULL,
+    [CurrBalanceLast04] decimal(19,4) NULL,
+    [CurrBalanceLast05] decimal(19,4) NULL,
+    [CurrBalanceLast06] decimal(19,4) NULL,
+    [CurrBalanceLast07] decimal(19,4) NULL,
+    [CurrBalanceLast08] decimal(19,4) NULL,
+    [CurrBalanceLast09] decimal(19,4) NULL,
+    [CurrBalanceLast10] decimal(19,4) NULL,
+    [CurrBalanceLast11] decimal(19,4) NULL,
+    [CurrBalanceLast12] decimal(19,4) NULL,
+    [UserDefined01] nvarchar(255) NULL,
+    [UserDefined02] nvarchar(255) NULL,
+    [UserDefined03] nvarchar(255) NULL,
+    [UserDefined04] nvarchar(255) NULL,
+    [UserDefined05] nvarchar(255) NULL,
+    [UpdatedOn] datetime NULL,
+    [CreateDate] datetime NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblUtilityPervSupplierMaster] (
-    [bitEvo] bit NULL DEFAULT 0
+    [bitEvo] bit NULL DEFAULT 0,
+    [Category] int NULL,
+    [SupplCode] nvarchar(255) NULL,
+    [SupplDesc] nvarchar(255) NULL,
+    [BalanceThis01] decimal(19,4) NULL,
+    [BalanceThis02] decimal(19,4) NULL,
+    [BalanceThis03] decimal(19,4) NULL,
+    [BalanceThis04] decimal(19,4) NULL,
+    [BalanceThis05] decimal(19,4) NULL,
+    [BalanceThis06] decimal(19,4) NULL,
+    [BalanceThis07] decimal(19,4) NULL,
+    [BalanceThis08] decimal(19,4) NULL,
+    [BalanceThis09] decimal(19,4) NULL,
+    [BalanceThis10] decimal(19,4) NULL,
+    [BalanceThis11] decimal(19,4) NULL,
+    [BalanceThis12] decimal(19,4) NULL,
+    [BalanceLast01] decimal(19,4) NULL,
+    [BalanceLast02] decimal(19,4) NULL,
+    [BalanceLast03] decimal(19,4) NULL,
+    [BalanceLast04] decimal(19,4) NULL,
+    [BalanceLast05] decimal(19,4) NULL,
+    [BalanceLast06] decimal(19,4) NULL,
+    [BalanceLast07] decimal(19,4) NULL,
+    [BalanceLast08] decimal(19,4) NULL,
+    [BalanceLast09] decimal(19,4) NULL,
+    [BalanceLast10] decimal(19,4) NULL,
+    [BalanceLast11] decimal(19,4) NULL,
+    [BalanceLast12] decimal(19,4) NULL,
+    [PostAddress01] nvarchar(255) NULL,
+    [PostAddress02] nvarchar(255) NULL,
+    [PostAddress03] nvarchar(255) NULL,
+    [PostAddress04] nvarchar(255) NULL,
+    [PostAddress05] nvarchar(255) NULL,
+    [TaxCode] int NULL,
+    [ExemptRef] nvarchar(255) NULL,
+    [PaymentTerms] int NULL,
+    [LastCrDate] datetime NULL,
+    [Blocked] int NULL,
+    [OpenItem] int NULL,
+    [CurrencyCode] int NULL,
+    [Contact] nvarchar(255) NULL,
+    [Telephone] nvarchar(255) NULL,
+    [Cellphone] nvarchar(255) NULL,
+    [Fax] nvarchar(255) NULL,
+    [UserDefined01] nvarchar(255) NULL,
+    [UserDefined02] nvarchar(255) NULL,
+    [UserDefined03] nvarchar(255) NULL,
+    [UserDefined04] nvarchar(255) NULL,
+    [UserDefined05] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL,
+    [UpdatedOn] datetime NULL,
+    [CreateDate] datetime NULL
+)
+GO
+
+-- The staging copies of the other accounting package's tables that the data importer (002) fills
+-- from its source, one column for each column its queries read; the conversion wizard reads them.
+CREATE TABLE [dbo].[tblUtilityPervLedgerMaster] (
+    [FinancialCategory] int NULL,
+    [AccNumber] nvarchar(255) NULL,
+    [AccDesc] nvarchar(255) NULL,
+    [NumberSubAccs] int NULL,
+    [BalanceThis01] decimal(19,4) NULL,
+    [BalanceThis02] decimal(19,4) NULL,
+    [BalanceThis03] decimal(19,4) NULL,
+    [BalanceThis04] decimal(19,4) NULL,
+    [BalanceThis05] decimal(19,4) NULL,
+    [BalanceThis06] decimal(19,4) NULL,
+    [BalanceThis07] decimal(19,4) NULL,
+    [BalanceThis08] decimal(19,4) NULL,
+    [BalanceThis09] decimal(19,4) NULL,
+    [BalanceThis10] decimal(19,4) NULL,
+    [BalanceThis11] decimal(19,4) NULL,
+    [BalanceThis12] decimal(19,4) NULL,
+    [BalanceLast01] decimal(19,4) NULL,
+    [BalanceLast02] decimal(19,4) NULL,
+    [BalanceLast03] decimal(19,4) NULL,
+    [BalanceLast04] decimal(19,4) NULL,
+    [BalanceLast05] decimal(19,4) NULL,
+    [BalanceLast06] decimal(19,4) NULL,
+    [BalanceLast07] decimal(19,4) NULL,
+    [BalanceLast08] decimal(19,4) NULL,
+    [BalanceLast09] decimal(19,4) NULL,
+    [BalanceLast10] decimal(19,4) NULL,
+    [BalanceLast11] decimal(19,4) NULL,
+    [BalanceLast12] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervFinancialCategories] (
+    [FinCode] int NULL,
+    [FinDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervTaxParameters] (
+    [ID] nvarchar(255) NULL,
+    [TaxControlAcc] nvarchar(255) NULL,
+    [TaxProvisionAcc] nvarchar(255) NULL,
+    [DefaultExclusive] int NULL,
+    [TaxPercent01] decimal(19,4) NULL,
+    [TaxPercent02] decimal(19,4) NULL,
+    [TaxPercent03] decimal(19,4) NULL,
+    [TaxPercent04] decimal(19,4) NULL,
+    [TaxPercent05] decimal(19,4) NULL,
+    [TaxPercent06] decimal(19,4) NULL,
+    [TaxPercent07] decimal(19,4) NULL,
+    [TaxPercent08] decimal(19,4) NULL,
+    [TaxPercent09] decimal(19,4) NULL,
+    [TaxPercent10] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervTaxDescription] (
+    [TaxDesc01] nvarchar(255) NULL,
+    [TaxDesc02] nvarchar(255) NULL,
+    [TaxDesc03] nvarchar(255) NULL,
+    [TaxDesc04] nvarchar(255) NULL,
+    [TaxDesc05] nvarchar(255) NULL,
+    [TaxDesc06] nvarchar(255) NULL,
+    [TaxDesc07] nvarchar(255) NULL,
+    [TaxDesc08] nvarchar(255) NULL,
+    [TaxDesc09] nvarchar(255) NULL,
+    [TaxDesc10] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCustomerCategories] (
+    [CCCode] int NULL,
+    [CCDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervDeliveryAddresses] (
+    [CustomerCode] nvarchar(255) NULL,
+    [CustDelivCode] nvarchar(255) NULL,
+    [SalesmanCode] nvarchar(255) NULL,
+    [Contact] nvarchar(255) NULL,
+    [Telephone] nvarchar(255) NULL,
+    [Cell] nvarchar(255) NULL,
+    [Fax] nvarchar(255) NULL,
+    [DelAddress01] nvarchar(255) NULL,
+    [DelAddress02] nvarchar(255) NULL,
+    [DelAddress03] nvarchar(255) NULL,
+    [DelAddress04] nvarchar(255) NULL,
+    [DelAddress05] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervSalesmanMaster] (
+    [Code] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL,
+    [Blocked] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervSupplierCategories] (
+    [SCCode] int NULL,
+    [SCDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervInventory] (
+    [Category] nvarchar(255) NULL,
+    [ItemCode] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL,
+    [Barcode] nvarchar(255) NULL,
+    [Blocked] int NULL,
+    [Physical] int NULL,
+    [UnitSize] nvarchar(255) NULL,
+    [UserDefText01] nvarchar(255) NULL,
+    [UserDefText02] nvarchar(255) NULL,
+    [UserDefText03] nvarchar(255) NULL,
+    [UserDefNum01] decimal(19,4) NULL,
+    [UserDefNum02] decimal(19,4) NULL,
+    [UserDefNum03] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervInventoryCategory] (
+    [ICCode] nvarchar(255) NULL,
+    [ICDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervInventoryGroups] (
+    [InvGroup] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL,
+    [SalesAcc] nvarchar(255) NULL,
+    [PurchAcc] nvarchar(255) NULL,
+    [COSAcc] nvarchar(255) NULL,
+    [Variance] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervMultiStore] (
+    [StoreCode] nvarchar(255) NULL,
+    [Description] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCurrencyFile] (
+    [CurrCode] int NULL,
+    [CurrDesc] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervLedgerParameters] (
+    [LastProfitLossAmt] decimal(19,4) NULL,
+    [SalesAcc] nvarchar(255) NULL,
+    [PurchAcc] nvarchar(255) NULL,
+    [PerStartThis01] datetime NULL,
+    [PerStartLast01] datetime NULL,
+    [PerEndThis12] datetime NULL,
+    [PerEndLast12] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervMultiStoreTrn] (
+    [StoreCode] nvarchar(255) NULL,
+    [ItemCode] nvarchar(255) NULL,
+    [LastInvDate] datetime NULL,
+    [LastPurchDate] datetime NULL,
+    [OpeningQty] decimal(19,4) NULL,
+    [CostThis12] decimal(19,4) NULL,
+    [QtyBuyThis01] decimal(19,4) NULL,
+    [QtyBuyThis02] decimal(19,4) NULL,
+    [QtyBuyThis03] decimal(19,4) NULL,
+    [QtyBuyThis04] decimal(19,4) NULL,
+    [QtyBuyThis05] decimal(19,4) NULL,
+    [QtyBuyThis06] decimal(19,4) NULL,
+    [QtyBuyThis07] decimal(19,4) NULL,
+    [QtyBuyThis08] decimal(19,4) NULL,
+    [QtyBuyThis09] decimal(19,4) NULL,
+    [QtyBuyThis10] decimal(19,4) NULL,
+    [QtyBuyThis11] decimal(19,4) NULL,
+    [QtyBuyThis12] decimal(19,4) NULL,
+    [QtyAdjustThis01] decimal(19,4) NULL,
+    [QtyAdjustThis02] decimal(19,4) NULL,
+    [QtyAdjustThis03] decimal(19,4) NULL,
+    [QtyAdjustThis04] decimal(19,4) NULL,
+    [QtyAdjustThis05] decimal(19,4) NULL,
+    [QtyAdjustThis06] decimal(19,4) NULL,
+    [QtyAdjustThis07] decimal(19,4) NULL,
+    [QtyAdjustThis08] decimal(19,4) NULL,
+    [QtyAdjustThis09] decimal(19,4) NULL,
+    [QtyAdjustThis10] decimal(19,4) NULL,
+    [QtyAdjustThis11] decimal(19,4) NULL,
+    [QtyAdjustThis12] decimal(19,4) NULL,
+    [QtySellThis01] decimal(19,4) NULL,
+    [QtySellThis02] decimal(19,4) NULL,
+    [QtySellThis03] decimal(19,4) NULL,
+    [QtySellThis04] decimal(19,4) NULL,
+    [QtySellThis05] decimal(19,4) NULL,
+    [QtySellThis06] decimal(19,4) NULL,
+    [QtySellThis07] decimal(19,4) NULL,
+    [QtySellThis08] decimal(19,4) NULL,
+    [QtySellThis09] decimal(19,4) NULL,
+    [QtySellThis10] decimal(19,4) NULL,
+    [QtySellThis11] decimal(19,4) NULL,
+    [QtySellThis12] decimal(19,4) NULL,
+    [QtyBuyLast] decimal(19,4) NULL,
+    [QtyAdjustLast] decimal(19,4) NULL,
+    [QtySellLast] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCashBookCurrency] (
+    [AccNumber] nvarchar(255) NULL,
+    [Balance01] decimal(19,4) NULL,
+    [Balance02] decimal(19,4) NULL,
+    [Balance03] decimal(19,4) NULL,
+    [Balance04] decimal(19,4) NULL,
+    [Balance05] decimal(19,4) NULL,
+    [Balance06] decimal(19,4) NULL,
+    [Balance07] decimal(19,4) NULL,
+    [Balance08] decimal(19,4) NULL,
+    [Balance09] decimal(19,4) NULL,
+    [Balance10] decimal(19,4) NULL,
+    [Balance11] decimal(19,4) NULL,
+    [Balance12] decimal(19,4) NULL,
+    [LastBalance01] decimal(19,4) NULL,
+    [LastBalance02] decimal(19,4) NULL,
+    [LastBalance03] decimal(19,4) NULL,
+    [LastBalance04] decimal(19,4) NULL,
+    [LastBalance05] decimal(19,4) NULL,
+    [LastBalance06] decimal(19,4) NULL,
+    [LastBalance07] decimal(19,4) NULL,
+    [LastBalance08] decimal(19,4) NULL,
+    [LastBalance09] decimal(19,4) NULL,
+    [LastBalance10] decimal(19,4) NULL,
+    [LastBalance11] decimal(19,4) NULL,
+    [LastBalance12] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervCostCodes] (
+    [JobCode] nvarchar(255) NULL,
+    [JCDesc] nvarchar(255) NULL,
+    [Blocked] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervHistoryHeader] (
+    [DocumentType] int NULL,
+    [DocumentNumber] nvarchar(255) NULL,
+    [CustomerCode] nvarchar(255) NULL,
+    [DocumentDate] datetime NULL,
+    [OrderNumber] nvarchar(255) NULL,
+    [SalesmanCode] nvarchar(255) NULL,
+    [Message01] nvarchar(255) NULL,
+    [Message02] nvarchar(255) NULL,
+    [Message03] nvarchar(255) NULL,
+    [Terms] int NULL,
+    [CurrencyCode] int NULL,
+    [ExchangeRate] decimal(19,4) NULL,
+    [DiscountPercent] decimal(19,4) NULL,
+    [Total] decimal(19,4) NULL,
+    [FCurrTotal] decimal(19,4) NULL,
+    [TotalTax] decimal(19,4) NULL,
+    [FCurrTotalTax] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervHistoryLines] (
+    [UserID] int NULL,
+    [DocumentType] int NULL,
+    [DocumentNumber] nvarchar(255) NULL,
+    [ItemCode] nvarchar(255) NULL,
+    [SearchType] int NULL,
+    [DDate] datetime NULL,
+    [UnitUsed] nvarchar(255) NULL,
+    [TaxType] int NULL,
+    [DiscountPercentage] decimal(19,4) NULL,
+    [Description] nvarchar(255) NULL,
+    [CostPrice] decimal(19,4) NULL,
+    [Qty] decimal(19,4) NULL,
+    [UnitPrice] decimal(19,4) NULL,
+    [InclusivePrice] decimal(19,4) NULL,
+    [FCurrUnitPrice] decimal(19,4) NULL,
+    [FCurrInclPrice] decimal(19,4) NULL,
+    [TaxAmt] decimal(19,4) NULL,
+    [FCurrTaxAmount] decimal(19,4) NULL,
+    [DiscountAmount] decimal(19,4) NULL,
+    [FCDiscountAmount] decimal(19,4) NULL,
+    [CostCode] nvarchar(255) NULL,
+    [Physical] int NULL,
+    [LinkNum] int NULL,
+    [MultiStore] nvarchar(255) NULL,
+    [LinkDocumentType] int NULL,
+    [QtyLeft] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervLedgerTransactions] (
+    [GDC] nvarchar(255) NULL,
+    [AccNumber] nvarchar(255) NULL,
+    [CurrCode] int NULL,
+    [PPeriod] int NULL,
+    [DDate] datetime NULL,
+    [Refrence] nvarchar(255) NULL,
+    [Amount] decimal(19,4) NULL,
+    [CurrAmt] decimal(19,4) NULL,
+    [Description] nvarchar(255) NULL,
+    [TransactionID] int NULL,
+    [AutoNumber] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[tblUtilityPervOpenItem] (
+    [DC] nvarchar(255) NULL,
+    [CSCode] nvarchar(255) NULL,
+    [MatchRef] nvarchar(255) NULL,
+    [BatchID] int NULL,
+    [PPeriod] int NULL,
+    [dDate] datetime NULL,
+    [Ref] nvarchar(255) NULL,
+    [Amount] decimal(19,4) NULL,
+    [CurrAmt] decimal(19,4) NULL
 )
 GO
 

@@ -27,6 +27,9 @@ INSERT INTO tblCoOptsN VALUES ('Province', 'Postal', 'Reg No.', 'Cheque', 'Custo
     'PROFIT AFTER TAX', 'PROFIT BEFORE TAX', 'GROSS PROFIT', 'OPERATING PROFIT', 'City', 0, 'Buyer', GETDATE());
 INSERT INTO tblPOSOpts (bitDisablePOS, bitAllowDisc, bitAllowAcctSales, bitAllowReturns, bitAllowVoids, intPOSPrcOpts, bitCashMode, bitAllowCheque, bitAllowCC, bitAllowGC, bitAutoPrint, bitPOSAIBC, strPosPricelist, bitUsePosPricelist)
 VALUES (0, 1, 1, 1, 1, 3, 0, 1, 1, 1, 1, 0, '', 0);
+INSERT INTO tblLastIDs (lngInvNumber, lngSONumber, lngQuoteNumber, lngPINumber, lngPONumber, lngRCNumber, lngDPNumber, lngJENumber, lngCNNumber, lngDNNumber, lngRQNumber, lngQuSysNumber, lngGVNumber, lngTKNumber, lngSHNumber, lngMSNumber,
+    lngCRNumber, lngRFQNumber, lngPSNumber, lngDANumber, lngWONumber, lngJBNumber, lngWPNumber, lngIWONumber, lngPYNumber, lngCBNumber, lngPRONumber, lngBMNumber, lngBMINumber, lngATNumber, lngRXNumber, lngOXNumber)
+VALUES (0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0);
 GO
 
 INSERT INTO tblUsers (strUserName, strName, strCellNumber, strEmail, strPassword, uID, dteCreated, blnIsLockedOut, blnMustChange)
@@ -499,13 +502,28 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 9, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 13, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('2400', 'VAT Output', 2, 1, 15, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkDeposit, bitIsLinkedAccount) VALUES ('2100', 'Customer Deposits', 2, 1, 14, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkREarnings, bitIsLinkedAccount) VALUES ('3000', 'Retained Earnings', 3, 1, 27, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkCEarnings, bitIsLinkedAccount) VALUES ('3100', 'Current Earnings', 3, 1, 28, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('4000', 'Sales', 4, 1, 30, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkSalesDisc, bitIsLinkedAccount) VALUES ('6100', 'Sales Discounts', 5, 1, 36, 'ZAR', 1, 1);
+-- Customers pay in cash into the bank account (the receipts' Paid By list).
+INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Cash', 'Cash', '1000', 0, 0, 1);
 GO
 
+-- The account legend (each type's number range) and the account-number format the account card
+-- uses: one four-digit segment, whose codes are the account numbers.
+INSERT INTO tblAccountsLegend (intAccType, intGLNumberFrom, intGLNumberTo) VALUES (1, 1000, 1999), (2, 2000, 2999), (3, 3000, 3999), (4, 4000, 4999), (5, 5000, 9999);
+INSERT INTO tblGLSegmentFormatSetup (strGLAccountSegment, strSeg1Name, intSeg1Format, intSeg1Length, bitIsUsed) VALUES ('0000', 'Account', 0, 4, 1);
+INSERT INTO tblGLSegmentSetup (intSegmentId, strCode, strDescription, bitIsPrimary, intAccType, intAccClass, intGroupCode) SELECT 1, intGLNumber, strDesc, 1, intAccType, intAccClass, intGroupCode FROM tblAccounts;
+GO
+
+INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, decSettleDisc, intSettleDays, intSettleCalcBy, intStatCalculated, bitCOD, bitDefCustomers, bitDefVendors, intTermType, intCalCalcBy, intISMonths, bitIsHP)
+VALUES ('30 Days', 2, 30, 0, 0, 0, 0, 0, 0, 1, 1, 0, 0, 0, 0);
+INSERT INTO tblCustomerCat (strCustCategory, strDesc, bitInactive, dteSystemDate) VALUES ('GENERAL', 'General', 0, GETDATE());
+INSERT INTO tblPriceData (strPricelist, strDesc, bitInactive, bitPriceIncl, dteLastUpdated) VALUES ('REGULAR', 'Regular', 0, 0, GETDATE());
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
 VALUES ('Cash Customer', 'Cash Customer', '', 'Cape Town', '', '', 'ZAR', 'ZA', '1100', 0, 0, '2026-01-01');
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
