@@ -183,5 +183,59 @@ Partial Public Class frmSales
             End Try
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Selects the customer's own payment type (tblCustomers.strTenderType) in cboPayment, as choosing
+    ''' the customer does. An unknown customer keeps the tender type already held.
+    ''' </summary>
+    Private Sub FetchPaymentTerms(ByVal strCustNumber As String)
+        Dim blnCloseCN As Boolean = False
+        Try
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                blnCloseCN = True
+            End If
+            Dim cmdTender As New SqlCommand("SELECT strTenderType FROM tblCustomers (NOLOCK) WHERE strCustName = @SQCustID", cn)
+            cmdTender.Parameters.AddWithValue("@SQCustID", strCustNumber)
+            Dim objTender As Object = cmdTender.ExecuteScalar()
+            If objTender IsNot Nothing AndAlso Not IsDBNull(objTender) Then strCustomerDefaultTenderType = CStr(objTender)
+        Finally
+            Try
+                If blnCloseCN AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+        cboPayment.SelectedIndex = cboPayment.FindStringExact(strCustomerDefaultTenderType)
+    End Sub
+
+    ''' <summary>
+    ''' Written after the delivery advice's own: False, after showing the error, when an adjusted
+    ''' serial/lot line (column 43) holds a serial number that has moved on since.
+    ''' </summary>
+    Private Function AllowSerialLotRowChange(ByVal intRow As Integer) As Boolean
+        If CBool(flxSales(intRow, 43)) = False Then Return True
+        If blnAdjusting = False Then Return True
+        Try
+            Dim oSerialNumbers As clSerialNumbers = DirectCast(flxSales.Rows(intRow).UserData, clSerialNumbers)
+            If oSerialNumbers IsNot Nothing Then
+                For intScan As Integer = 1 To oSerialNumbers.Count
+                    If oSerialNumbers(intScan - 1).SerialLotType = 0 And oSerialNumbers(intScan - 1).LastDoc.Length > 0 Then
+                        Throw New InvalidUserOperationException("Can't Change Serial Item that Contain Subsequent Movement.")
+                    End If
+                Next intScan
+            End If
+            Return True
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Whether a bin row belongs to the line's location: the bin picker is offered that location's bins.
+    ''' </summary>
+    Private Function CheckIfLocationBinMatched(ByVal oBin As Global.Palladium.DAL.InvBinExt, ByVal strLoc As String) As Boolean
+        Return oBin.strLocName = strLoc
+    End Function
 End Class
 End Namespace
