@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports NorreLio.Palladium.Common.Tax
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
@@ -237,5 +238,103 @@ Partial Public Class frmSales
     Private Function CheckIfLocationBinMatched(ByVal oBin As Global.Palladium.DAL.InvBinExt, ByVal strLoc As String) As Boolean
         Return oBin.strLocName = strLoc
     End Function
+
+    ''' <summary>
+    ''' Contract pricing on the whole document, written after the sales quote's own on this form's
+    ''' columns: each item line's amount on the contract's basis (tax included unless the contract
+    ''' prices tax exclusive) goes to ContPriceTotal and adds up to the document total the contract
+    ''' reads; then each line takes the contract discount for that total (ContPriceDefault set,
+    ''' ContPriceValue the discount) or else its discount matrix entry, unless the user has overridden
+    ''' the contract discount (ContPriceOverride). Tax discount lines are left out of the tax. The callers
+    ''' pass whether they switched the document into adjust mode; the repricing is the same either way.
+    ''' </summary>
+    Private Sub CalcContractPricing(Optional ByVal blnAdjusted As Boolean = False)
+        If blnDontCalcTotals Then Exit Sub
+        If blnDiscountLine Then Exit Sub
+        If oContractPricing Is Nothing OrElse oContractPricing.Count = 0 Then Exit Sub
+
+        Dim decTotal As Decimal = 0
+
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+
+            For intCount As Integer = 1 To flxSales.Rows.Count - 1
+                If flxSales(intCount, COL_PARTNO) Is Nothing Then Continue For
+
+                Dim decLineTotal As Decimal = System.Math.Round(CDec(flxSales(intCount, COL_QTY)) * CDec(flxSales(intCount, COL_SEL_PRICE)), 2)
+                Dim decNewPrice As Decimal = decLineTotal
+
+                If (Not oTaxCodes.TaxNotSetup) And (Not CBool(flxSales(intCount, SalesGridCols.DiscountTax))) Then
+                    Dim oTaxExemptions As New clTaxExemptions
+                    Dim dtcPartEx As New SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
+                    dtcPartEx.Parameters.AddWithValue("@SQPart", CStr(flxSales(intCount, COL_PARTNO)))
+                    Using drdPartEx As SqlDataReader = dtcPartEx.ExecuteReader
+                        Do While drdPartEx.Read = True
+                            oTaxExemptions.Add(CStr(drdPartEx(0)))
+                        Loop
+                        drdPartEx.Close()
+                    End Using
+
+                    Dim oTax As New clTaxLine(oTaxCodes, oCustomerExemptions, oTaxExemptions)
+                    oTax.InputTaxCode = CStr(flxSales(intCount, COL_TAX_CODE))
+                    oTax.InputLineAmount = decLineTotal
+                    If (Not oTax.LineNotValid) Then decLineTotal = oTax.ReturnTotal() - oTax.ReturnTotalTax()
+
+                    If (Not oContractPricing.ApplyTaxExcl) Then
+                        If oTax.ReturnTaxIncluded Then
+                            If (Not oTax.LineNotValid) Then decNewPrice = oTax.ReturnTotal()
+                        Else
+                            decNewPrice = oTax.ReturnTotal()
+                        End If
+                    Else
+                        If oTax.ReturnTaxIncluded Then
+                            If (Not oTax.LineNotValid) Then decNewPrice = decLineTotal
+                        End If
+                    End If
+                End If
+
+                flxSales(intCount, SalesGridCols.ContPriceTotal) = decNewPrice
+                decTotal += decNewPrice
+            Next
+
+            For intCount As Integer = 1 To flxSales.Rows.Count - 1
+                If flxSales(intCount, COL_PARTNO) Is Nothing Then Continue For
+
+                Dim decCPrice As Decimal = oContractPricing.ApplyContractPricing(CStr(flxSales(intCount, COL_PARTNO)), decTotal)
+
+                If decCPrice > 0 Then
+                    If CBool(flxSales(intCount, SalesGridCols.ContPriceOverride)) And (CDec(flxSales(intCount, COL_DISC_PERC)) <> CDec(flxSales(intCount, SalesGridCols.ContPriceValue))) Then Continue For
+                    flxSales(intCount, SalesGridCols.ContPriceDefault) = True
+                    flxSales(intCount, COL_DISC_PERC) = decCPrice
+                    flxSales(intCount, SalesGridCols.ContPriceValue) = decCPrice
+                    FlxAfterEdit(COL_DISC_PERC, intCount, blnBypassContractPricing:=True)
+                Else
+                    Dim dtcDiscounts As New SqlCommand("SELECT decDiscount FROM tblDiscountMatrix INNER JOIN tblCustomers ON tblDiscountMatrix.strCustCategory = tblCustomers.strCustCategory INNER JOIN tblInv ON tblDiscountMatrix.strInvCategory = tblInv.strCategory WHERE tblCustomers.strCustName = @SQstrCustName AND tblInv.strPartNumber = @SQstrPartNumber", cn)
+                    dtcDiscounts.Parameters.AddWithValue("@SQstrCustName", txtCustNumber.Text)
+                    dtcDiscounts.Parameters.AddWithValue("@SQstrPartNumber", CStr(flxSales(intCount, COL_PARTNO)))
+                    Using drdDiscounts As SqlDataReader = dtcDiscounts.ExecuteReader
+                        If drdDiscounts.HasRows = True Then
+                            drdDiscounts.Read()
+                            flxSales(intCount, COL_DISC_PERC) = CDec(drdDiscounts.Item(0))
+                        Else
+                            flxSales(intCount, COL_DISC_PERC) = 0D
+                        End If
+                        drdDiscounts.Close()
+                    End Using
+
+                    flxSales(intCount, SalesGridCols.ContPriceDefault) = False
+                    flxSales(intCount, SalesGridCols.ContPriceValue) = flxSales(intCount, COL_DISC_PERC)
+                    FlxAfterEdit(COL_DISC_PERC, intCount, blnBypassContractPricing:=True)
+                End If
+            Next
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Sub
 End Class
 End Namespace
