@@ -495,10 +495,10 @@ Partial Public Class frmSales
         ' A failure setting the attachment buttons is logged, not shown, so the grid and button
         ' updates below still run.
         Try
-            SetExistingFiles(txtDocNumber.Text, Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
-            SetExistingPODFiles(txtDocNumber.Text, Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnPOD, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(txtDocNumber.Text, Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingPODFiles(txtDocNumber.Text, Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnPOD, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
-            Call LogError(ex)
+            Call Global.Palladium.Controls.InteropHelper.LogError(ex)
         End Try
 
         ' The NettDisc column shows only for sales orders while btnRecord is disabled.

@@ -336,5 +336,44 @@ Partial Public Class frmSales
             End Try
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The revisions kept of a document (tblInvoiceDocREV, as frmSales.5 records them), oldest first.
+    ''' </summary>
+    Private Function GetRevisionNumber(ByVal strDocNumber As String) As List(Of String)
+        Dim lstRevisions As New List(Of String)
+        Dim blnCloseCN As Boolean = False
+        Try
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                blnCloseCN = True
+            End If
+            Dim cmdRev As New SqlCommand("SELECT intRevisionNumber FROM tblInvoiceDocREV WHERE strInvDocID = @SQDocNumber AND intRevisionNumber IS NOT NULL ORDER BY intRevisionNumber", cn)
+            cmdRev.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+            Using drRev As SqlDataReader = cmdRev.ExecuteReader
+                Do While drRev.Read
+                    lstRevisions.Add(CStr(drRev(0)))
+                Loop
+            End Using
+        Finally
+            Try
+                If blnCloseCN AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+        Return lstRevisions
+    End Function
+
+    ''' <summary>
+    ''' The bin searches of a line's issue location, as the credit note's own in frmSales.51: first a
+    ''' bin the user may use at that location with stock available, then any bin the user may use there.
+    ''' </summary>
+    Private Function LocationFilter(ByVal oBin As Global.Palladium.DAL.InvBinExt, ByVal strLoc As String) As Boolean
+        Return LocationNameFilter(oBin, strLoc) AndAlso oBin.decAvail > 0
+    End Function
+
+    Private Function LocationNameFilter(ByVal oBin As Global.Palladium.DAL.InvBinExt, ByVal strLoc As String) As Boolean
+        Return oBin.HasAccess.HasValue AndAlso oBin.HasAccess.Value = True AndAlso strLoc.Equals(oBin.strLocName)
+    End Function
 End Class
 End Namespace
