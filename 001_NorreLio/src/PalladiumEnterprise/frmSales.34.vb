@@ -163,7 +163,7 @@ Partial Public Class frmSales
             cmdInv = New SqlCommand("SELECT * FROM dbo.fnTblInvLocations(@SQLocationCriteria) tblInv " _
                                     & "WHERE strPartNumber IN (SELECT DISTINCT strPartNumber FROM tblOrderDocDT WHERE strOrdDocID = @SQDocNumber AND bitDiscountTax = 0)", cn)
             cmdInv.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
-            cmdInv.Parameters.AddWithValue("@SQLocationCriteria", GetLocationCriteria("tblOrderDocDT", "strOrdDocID", txtDocNumber.Text, "strLocation", cn))
+            cmdInv.Parameters.AddWithValue("@SQLocationCriteria", clCommonFunctions.GetLocationCriteria("tblOrderDocDT", "strOrdDocID", txtDocNumber.Text, "strLocation", cn))
 
             ' strInvDocID is renamed to strOrdDocID to match the dataset column it fills.
             cmdOrdDocDimensions = New SqlCommand("SELECT strInvDocID AS strOrdDocID, intDocLineNo, intDimLineNo, intDimColNo, decValue, strDimColHeading, bitVisible " _

@@ -375,5 +375,174 @@ Partial Public Class frmSales
     Private Function LocationNameFilter(ByVal oBin As Global.Palladium.DAL.InvBinExt, ByVal strLoc As String) As Boolean
         Return oBin.HasAccess.HasValue AndAlso oBin.HasAccess.Value = True AndAlso strLoc.Equals(oBin.strLocName)
     End Function
+
+    ''' <summary>
+    ''' The customer's contract pricing and trade discount matrix at the document date, as the sales
+    ''' quote loads its own; on failure the previous rules stay.
+    ''' </summary>
+    Private Sub LoadContractPricing()
+        Try
+            oContractPricing = New clContractPricing(strContractPricing, dtpDocDate.Value)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
+    Private Sub LoadTradeDiscountMatrixTypes()
+        Try
+            oTradeDiscounts = New clTradeDiscounts(strMatrixType, dtpDocDate.Value)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The twelve optional fields' suggestions (tblAutoComplete, Sales module), as the delivery
+    ''' advice loads and saves its own.
+    ''' </summary>
+    Private Function OptionalFieldCombos() As ComboBox()
+        Return New ComboBox() {cboField1, cboField2, cboField3, cboField4, cboField5, cboField6, cboField7, cboField8, cboField9, cboField10, cboField11, cboField12}
+    End Function
+
+    Private Sub LoadOptionalFieldsAutoComplete()
+        Dim blnOpen As Boolean = False
+        Dim cboFields() As ComboBox = OptionalFieldCombos()
+        Try
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                blnOpen = True
+            End If
+            For Each cboField As ComboBox In cboFields
+                cboField.Items.Clear()
+                cboField.ResetText()
+            Next
+            Dim cmd As New SqlCommand("SELECT intField, strValue FROM tblAutoComplete WHERE intModule = @SQModule ORDER BY strValue", cn)
+            cmd.Parameters.AddWithValue("@SQModule", Settings.mEntEnums.PL_AutoCompleteModule.Sales).SqlDbType = SqlDbType.TinyInt
+            Using drData As SqlDataReader = cmd.ExecuteReader
+                While drData.Read
+                    Dim intField As Integer = CInt(drData(0))
+                    If intField >= 1 AndAlso intField <= cboFields.Length Then cboFields(intField - 1).Items.Add(CStr(drData(1)))
+                End While
+            End Using
+        Catch exp As Exception
+            ErrorDialog.Show(exp, Me)
+        Finally
+            If blnOpen Then
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch
+                End Try
+            End If
+        End Try
+    End Sub
+
+    Private Sub SaveOptionalFieldsAutoComplete(Optional ByVal ACTIVETRANS As SqlTransaction = Nothing)
+        Dim blnConnClosed As Boolean = False
+        Dim cboFields() As ComboBox = OptionalFieldCombos()
+        Try
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                blnConnClosed = True
+            End If
+            Dim cmd As New SqlCommand("INSERT INTO tblAutoComplete(intField, strValue, intModule) VALUES (@SQintField,@SQstrValue,@SQintModule)", cn)
+            If ACTIVETRANS IsNot Nothing Then cmd.Transaction = ACTIVETRANS
+            For intField As Integer = 1 To cboFields.Length
+                Dim cboField As ComboBox = cboFields(intField - 1)
+                ' A new, non-blank value only; one already stored (duplicate key) is skipped.
+                If Len(Trim(cboField.Text)) > 0 And cboField.FindStringExact(cboField.Text) = -1 Then
+                    Try
+                        cmd.Parameters.Clear()
+                        cmd.Parameters.AddWithValue("@SQintField", intField).SqlDbType = SqlDbType.TinyInt
+                        cmd.Parameters.AddWithValue("@SQstrValue", cboField.Text).SqlDbType = SqlDbType.NVarChar
+                        cmd.Parameters.AddWithValue("@SQintModule", Settings.mEntEnums.PL_AutoCompleteModule.Sales).SqlDbType = SqlDbType.TinyInt
+                        cmd.ExecuteNonQuery()
+                    Catch ex As SqlException When ex.Number = 2627
+                    End Try
+                End If
+            Next
+        Finally
+            If blnConnClosed Then
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch
+                End Try
+            End If
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Before a posted document's profit centre allocations change, as the journal entry and stock
+    ''' count forms check theirs: allocations on accounts that no longer allow centres are listed and,
+    ''' when the user agrees, all the document's journal allocations are removed (True); False when the
+    ''' user declines or on an error. Documents older than last year pass unchecked.
+    ''' </summary>
+    Private Function AllowProfitCenterAlloc(ByVal DocumentNumber As String) As Boolean
+        Dim SQL As SqlCommand
+        Dim SQLTRN As SqlTransaction = Nothing
+        Dim lngJournalID As Long = 0
+        Dim dteDate As Date
+        Dim strList As String = ""
+        Dim bitIsCurrentYear As Boolean
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            SQLTRN = cn.BeginTransaction
+
+            SQL = New SqlCommand("SELECT lngJourID, dteJournalDate FROM tblInvoiceDoc WHERE strInvDocID = @SQDocID", cn, SQLTRN)
+            SQL.Parameters.AddWithValue("@SQDocID", DocumentNumber)
+            Using dataReader As SqlDataReader = SQL.ExecuteReader
+                While dataReader.Read
+                    lngJournalID = CLng(dataReader.Item(0))
+                    dteDate = CDate(dataReader.Item(1))
+                End While
+                dataReader.Close()
+            End Using
+
+            If dteDate >= mSysVariables.dteCurrentYearBegan Then
+                bitIsCurrentYear = True
+            ElseIf dteDate >= mSysVariables.dteLYStarted Then
+                bitIsCurrentYear = False
+            Else
+                Return True
+            End If
+
+            If bitIsCurrentYear Then
+                SQL = New SqlCommand("SELECT DISTINCT a.intGLNumber, b.strDesc FROM tblCenterEnt as c INNER JOIN tblJournalEnt as a ON c.lngJourID = a.lngJourID AND c.intLineNum = a.intLineNum INNER JOIN tblAccounts as b ON a.intGLNumber = b.intGLNumber WHERE (c.lngJourID = @SQJournal) AND (a.intGLNumber IN (SELECT intGLNumber FROM tblAccounts WHERE bitAllowCenters = 0 AND intAccType <> 3))", cn, SQLTRN)
+            Else
+                SQL = New SqlCommand("SELECT DISTINCT a.intGLNumber, b.strDesc FROM tblCenterEntLY as c INNER JOIN tblJournalEntLY as a ON c.lngJourID = a.lngJourID AND c.intLineNum = a.intLineNum INNER JOIN tblAccountsLY as b ON a.intGLNumber = b.intGLNumber WHERE (c.lngJourID = @SQJournal) AND (a.intGLNumber IN (SELECT intGLNumber FROM tblAccountsLY WHERE bitAllowCenters = 0 AND intAccType <> 3))", cn, SQLTRN)
+            End If
+            SQL.Parameters.AddWithValue("@SQJournal", lngJournalID)
+            Using dataReader As SqlDataReader = SQL.ExecuteReader
+                While dataReader.Read
+                    strList = strList & CStr(dataReader.Item(0)) & " - " & CStr(dataReader.Item(1)) & vbCrLf
+                End While
+                dataReader.Close()
+            End Using
+
+            If strList.Length = 0 Then Return True
+            If MessageBox.Show("Profit Center Allocations have been Deactivated for the following Accounts. If you proceed, all Profit Center Allocations will be removed from the Transaction, and need to be reassigned." & vbNewLine & vbNewLine & strList, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> System.Windows.Forms.DialogResult.Yes Then Return False
+
+            If bitIsCurrentYear Then
+                SQL = New SqlCommand("DELETE FROM tblCenterEnt WHERE lngJourID = @SQJournal", cn, SQLTRN)
+            Else
+                SQL = New SqlCommand("DELETE FROM tblCenterEntLY WHERE lngJourID = @SQJournal", cn, SQLTRN)
+            End If
+            SQL.Parameters.AddWithValue("@SQJournal", lngJournalID)
+            SQL.ExecuteNonQuery()
+            SQLTRN.Commit()
+            Return True
+        Catch ex As Exception
+            Try
+                If SQLTRN IsNot Nothing Then SQLTRN.Rollback()
+            Catch
+            End Try
+            ErrorDialog.Show(ex, Me, False)
+            Return False
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Function
 End Class
 End Namespace
