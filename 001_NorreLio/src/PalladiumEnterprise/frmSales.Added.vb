@@ -544,5 +544,33 @@ Partial Public Class frmSales
             End Try
         End Try
     End Function
+
+    ''' <summary>
+    ''' The customer button: the picked customer (any currency) becomes the document's, after its TPIN
+    ''' check, and is set up as ChangeCustomer sets a new one (SetCustomer, GetCustomerDescription).
+    ''' </summary>
+    Private Sub cmdCustLookup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCustLookup.Click
+        Using frmCPicker As New frmCustomerPickerNew(True, "", False, "", "", Nothing, False, Nothing)
+            If frmCPicker.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            If Not CheckCustomerTPIN(frmCPicker.strCustNumberPicked) Then Exit Sub
+            txtCustNumber.Text = frmCPicker.strCustNumberPicked
+        End Using
+        blnShowOverdueMessage = True
+        SetCustomer(False, False, False)
+        GetCustomerDescription()
+    End Sub
+
+    ''' <summary>
+    ''' The grid menu's Delete Row: the selected line goes as a Delete key press takes it, through the
+    ''' grid's own before/after delete handlers (serial check, bins, totals, row numbers).
+    ''' </summary>
+    Private Sub DeleteRowToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteRowToolStripMenuItem.Click
+        If Not flxSales.AllowEditing OrElse flxSales.Row < 1 Then Exit Sub
+        Dim args As New C1.Win.C1FlexGrid.RowColEventArgs(flxSales.Row, flxSales.Col)
+        flxSales_BeforeDeleteRow(flxSales, args)
+        If args.Cancel Then Exit Sub
+        flxSales.Rows.Remove(args.Row)
+        flxSales_AfterDeleteRow(flxSales, args)
+    End Sub
 End Class
 End Namespace
