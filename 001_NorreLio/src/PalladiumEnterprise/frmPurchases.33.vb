@@ -35,7 +35,7 @@ Partial Friend Class frmPurchases
                 blnIsNotDefaultUser = True
                 invBinExt.strUserName = mSystemVariables.PL_oCurrentUser.UserName
             End If
-            If TransactionType = PurchaseType.PurchaseReceip Then
+            If TransactionType = PurchaseType.PurchaseInvoice Then
                 listInvBinExtTemp = dal.BinExtReceiving_Search(invBinExt, String.Empty)
                 ' Nothing was found under the user's filter, so search again without the user
                 ' name. This tells a bin the user may not use (security) apart from a part with no
@@ -146,7 +146,7 @@ Partial Friend Class frmPurchases
                 ' last fallback takes a bin only when exactly one allowed bin exists for the part
                 ' and row; an ambiguous case goes to the picker.
                 If strBinAssignId Is Nothing Or String.IsNullOrEmpty(strBinAssignId) Then
-                    If TransactionType = PurchaseType.PurchaseReceip Then
+                    If TransactionType = PurchaseType.PurchaseInvoice Then
                         intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.strDocId = strDocId And x.bitReceivingBin)
                         If intMatch < 0 Then
                             intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.bitReceivingBin)
@@ -191,7 +191,7 @@ Partial Friend Class frmPurchases
                     ' so a bin loaded for any row of the part can match.
                     If Not strPreviousBin = CStr(flxPurchases(row, FPOCIndex.BinSelected)) Then
                         AdjustPreviousLocationQty(row)
-                        If TransactionType = PurchaseType.PurchaseReceip Then
+                        If TransactionType = PurchaseType.PurchaseInvoice Then
                             intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.strDocId = strDocId And x.bitReceivingBin)
                             If intMatch < 0 Then
                                 intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.bitReceivingBin)

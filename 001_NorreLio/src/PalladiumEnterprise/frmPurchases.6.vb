@@ -30,7 +30,7 @@ Partial Class frmPurchases
     ''' </summary>
     Private Sub mnuAdditionalCosts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAdditionalCosts.Click, btnAdditionalCosts.Click
         If blnPosted = True Then
-            If Not (TransactionType <> PurchaseType.PurchaseCreditMemos And TransactionType <> PurchaseType.PurchaseReturns) Then
+            If Not (TransactionType <> PurchaseType.PurchaseInvoice And TransactionType <> PurchaseType.PurchaseReturns) Then
                 ' Documents dated before the start of the current fiscal year are refused before
                 ' anything is loaded or written.
                 If dtpDocDate.Value < mSysVariables.dteCurrentYearBegan Then

@@ -65,5 +65,43 @@ Partial Friend Class frmPurchases
         UniqueTransactionFieldID = 58
         LineNumber = 60
     End Enum
+    ''' <summary>
+    ''' The columns the discount line fills, by the same positions (1 item, 2 description, 3
+    ''' location, 4 quantity, 8 stock quantity, 10 unit price, 12 tax code, 13 tax, 14 total); the
+    ''' flag marking the discount or promotion line is kept after the named columns.
+    ''' </summary>
+    Private Enum FC
+        Code = 1
+        Description = 2
+        Location = 3
+        Qty = 4
+        QtyReceived = 8
+        NetAmount = 10
+        VatCode = 12
+        VatAmount = 13
+        Total = 14
+        IsDiscountLineOrPromotion = 70
+    End Enum
+
+    ''' <summary>
+    ''' The columns the bin assignment reads: the line's bins (5 codes, 59 ids), the row id its bin
+    ''' entries are matched by (60), the quantity and location they were assigned for (61, 62),
+    ''' the chosen bin (63), the serial flag (57), the order it came from (54) and its quick-view
+    ''' status (43).
+    ''' </summary>
+    Private Enum FPOCIndex
+        PartNumber = 1
+        Location = 3
+        Qty = 4
+        BinAssigned = 5
+        BinAssignedQVStatus = 43
+        OrderNumber = 54
+        HasSerial = 57
+        BinAssignedId = 59
+        LocationNameisAvail = 60
+        BinAssignedQty = 61
+        BinSelected = 62
+        LocationName = 63
+    End Enum
 End Class
 End Namespace
