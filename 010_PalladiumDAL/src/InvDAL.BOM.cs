@@ -92,6 +92,12 @@ namespace Palladium.DAL
         [DataMember(IsRequired = false)]
         public bool bitStockingBin { get; set; }
 
+        /// <summary>A bin kept for one item only; the purchase form prefers bins that are not.</summary>
+        public bool bitExclusive { get; set; }
+
+        /// <summary>The bin's place in the item's bin order; the purchase form falls back to the default bin at 0.</summary>
+        public int intOrder { get; set; }
+
         [DataMember(IsRequired = false)]
         public bool bitProductionBin { get; set; }
 
@@ -224,5 +230,14 @@ namespace Palladium.DAL
 
         [DataMember(IsRequired = false)]
         public bool bitPickingBin { get; set; }
+
+        /// <summary>The purchase form's name for the line number (its grid row).</summary>
+        public int intRowId { get { return intLineNo; } set { intLineNo = value; } }
+
+        /// <summary>The line's item on a goods received voucher's bin line.</summary>
+        public string strPartNum { get; set; }
+
+        /// <summary>The line's item on a supplier invoice's bin line.</summary>
+        public string strPartNumber { get; set; }
     }
 }

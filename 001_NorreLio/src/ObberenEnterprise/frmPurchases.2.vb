@@ -334,7 +334,7 @@ Partial Friend Class frmPurchases
                 Dim strDocLimit As String = decDocLimit.ToString(Globalization.CultureInfo.InvariantCulture)
                 ' Selects active purchase-document groups whose inclusive range docLimitIncFrom to
                 ' docLimitIncTo contains the converted total.
-                Dim dt As DataTable = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where CAST(" & strDocLimit & " AS MONEY)>= docLimitIncFrom and CAST(" & strDocLimit & " AS MONEY)<= docLimitIncTo and bitInactive=0  and intApproverType = " & ClPOApprovers.PQUserApprovalType.Purchase_Document)
+                Dim dt As DataTable = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where CAST(" & strDocLimit & " AS MONEY)>= docLimitIncFrom and CAST(" & strDocLimit & " AS MONEY)<= docLimitIncTo and bitInactive=0  and intApproverType = " & ClPOApprovers.ApproverType.PurchaseOrder)
 
                 cboApprovers.DataSource = dt
                 cboApprovers.DisplayMember = "strGroupName"

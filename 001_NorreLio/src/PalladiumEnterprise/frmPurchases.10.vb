@@ -430,8 +430,8 @@ Partial Friend Class frmPurchases
                                     If CInt(flxPurchases.Item(Row, 22)) <> 5 Then
                                         getAllBinItems(CStr(flxPurchases.Item(Row, 1)), CStr(flxPurchases.Item(Row, 3)), Row, txtDocNumber.Text)
                                         listInvBinExtRowId.RemoveAll(Function(p) p.strPartnumber = CStr(flxPurchases.Item(Row, 1)) And _
-                                                                          p.strBin = CStr(flxPurchases.Item(Row, 3)) And _
-                                                                          p.strDocumentNumber = txtDocNumber.Text)
+                                                                          p.strLocName = CStr(flxPurchases.Item(Row, 3)) And _
+                                                                          p.strDocId = txtDocNumber.Text)
                                     End If
                                     CheckQtyAvailableInBin(Row)
                                 End If

@@ -613,7 +613,7 @@ Partial Friend Class frmPurchases
                         flxPurchases.Item(intLine, 20) = CBool(rdrStock(2))
                         flxPurchases.Item(intLine, 21) = CBool(rdrStock(3))
                     Else
-                        Throw New Global.Palladium.Common.Helpers.InventoryNotFoundException("Item Not Found: " & CStr(flxPurchases.Item(intLine, 1)))
+                        Throw New NorreLio.Palladium.Common.Settings.InventoryNotFoundException("Item Not Found: " & CStr(flxPurchases.Item(intLine, 1)))
                     End If
 
                     rdrStock.Close()

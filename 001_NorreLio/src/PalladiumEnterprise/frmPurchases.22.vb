@@ -465,9 +465,9 @@ Partial Friend Class frmPurchases
                 ' fails, the bin code and ID are cleared to empty and 0.
                 If flxPurchases.Item(x, 22) <> 1 Then
 
-                    iBinExtIndex = listInvBinExt.FindIndex(Function(y) y.strPartNumber = flxPurchases.Item(x, 1) AndAlso y.strBinLocation = flxPurchases.Item(x, 20) AndAlso y.lngId = flxPurchases.Item(x, 63))
+                    iBinExtIndex = listInvBinExt.FindIndex(Function(y) y.strPartNumber = flxPurchases.Item(x, 1) AndAlso y.strLocName = flxPurchases.Item(x, 20) AndAlso y.lngBinId = flxPurchases.Item(x, 63))
                     If iBinExtIndex < 0 Then
-                        iBinExtIndex = listInvBinExt.FindIndex(Function(y) y.strPartNumber = flxPurchases.Item(x, 1) AndAlso y.blnIsDefault = 1 AndAlso y.intOrder = 0)
+                        iBinExtIndex = listInvBinExt.FindIndex(Function(y) y.strPartNumber = flxPurchases.Item(x, 1) AndAlso y.bitDefault = True AndAlso y.intOrder = 0)
                     End If
 
                     If iBinExtIndex > -1 Then
@@ -669,7 +669,7 @@ Partial Friend Class frmPurchases
             Try
                 Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
             Catch ex As Exception
-                InteropHelper.LogError(ex)
+                Global.Palladium.Controls.InteropHelper.LogError(ex)
             End Try
 
         Catch excError As Exception
@@ -678,7 +678,7 @@ Partial Friend Class frmPurchases
             ' recalculated.
             blnDontCalcTotals = False
             ErrorDialog.Show(excError, Me)
-            Call ClearForm()
+            Call ClearForm(True, True)
             GetRevisionDetails()
             Exit Sub
         Finally

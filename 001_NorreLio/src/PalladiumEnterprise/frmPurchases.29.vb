@@ -17,22 +17,22 @@ Partial Class frmPurchases
             If isRowAdding = False Then
                 ' The removed line's allocations are dropped before the pass below. On this branch
                 ' both lists are used without a Nothing check, so they must already exist.
-                listInvBinExt.RemoveAll(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = row)
+                listInvBinExt.RemoveAll(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = row)
 
-                listInvBinExtRowId.RemoveAll(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = row)
+                listInvBinExtRowId.RemoveAll(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = row)
 
                 ' A row with an item code in column 1 keeps its allocations. A blank or whitespace
                 ' item code loses them (see the Else branch).
                 For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
                     If String.IsNullOrWhiteSpace(flxPurchases(intRow, 1)) = False Then
                         If Not listInvBinExt Is Nothing Then
-                            For Each invBin1 In listInvBinExt.Where(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                            For Each invBin1 In listInvBinExt.Where(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
                                 invBin1.intRowId = intRow
                             Next
                         End If
 
                         If Not listInvBinExtRowId Is Nothing Then
-                            For Each invBin1 In listInvBinExtRowId.Where(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                            For Each invBin1 In listInvBinExtRowId.Where(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
                                 invBin1.intRowId = intRow
                             Next
                         End If
@@ -43,9 +43,9 @@ Partial Class frmPurchases
                     Else
                         flxPurchases(intRow, 60) = intRow
 
-                        listInvBinExt.RemoveAll(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                        listInvBinExt.RemoveAll(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
 
-                        listInvBinExtRowId.RemoveAll(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                        listInvBinExtRowId.RemoveAll(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
                     End If
                 Next
             Else
@@ -55,13 +55,13 @@ Partial Class frmPurchases
                 For intRow As Integer = flxPurchases.Rows.Count - 1 To 1 Step -1
                     If String.IsNullOrWhiteSpace(flxPurchases(intRow, 1)) = False Then
                         If Not listInvBinExt Is Nothing Then
-                            For Each invBin1 In listInvBinExt.Where(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                            For Each invBin1 In listInvBinExt.Where(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
                                 invBin1.intRowId = intRow
                             Next
                         End If
 
                         If Not listInvBinExtRowId Is Nothing Then
-                            For Each invBin1 In listInvBinExtRowId.Where(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                            For Each invBin1 In listInvBinExtRowId.Where(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
                                 invBin1.intRowId = intRow
                             Next
                         End If
@@ -70,9 +70,9 @@ Partial Class frmPurchases
                     Else
                         flxPurchases(intRow, 60) = intRow
 
-                        listInvBinExt.RemoveAll(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                        listInvBinExt.RemoveAll(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
 
-                        listInvBinExtRowId.RemoveAll(Function(x) x.strDocNumber = strDocNumber AndAlso x.intRowId = intRow)
+                        listInvBinExtRowId.RemoveAll(Function(x) x.strDocId = strDocNumber AndAlso x.intRowId = intRow)
                     End If
                 Next intRow
             End If

@@ -339,7 +339,7 @@ Partial Class frmPurchases
                                 txtSalesDocNo.Text = frmNewSales.txtDocNumber.Text
                             Else
                                 frmProgress.Close()
-                                cn = New SqlClient.SqlConnection(PL_CurrentConnectionString)
+                                cn = New SqlClient.SqlConnection(mSysVariables.PL_CurrentConnectionString)
                                 Throw New InvalidUserOperationException("Customer Password is Incorrect. Please contact your System Administrator.")
 
                             End If
@@ -349,7 +349,7 @@ Partial Class frmPurchases
                             ErrorDialog.Show(ex, Me, False)
                             frmProgress.Close()
                         Finally
-                            cn = New SqlClient.SqlConnection(PL_CurrentConnectionString)
+                            cn = New SqlClient.SqlConnection(mSysVariables.PL_CurrentConnectionString)
                         End Try
 
                         'Update Sales Document No

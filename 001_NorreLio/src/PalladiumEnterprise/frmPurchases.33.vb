@@ -164,11 +164,11 @@ Partial Friend Class frmPurchases
                         ' Returns prefer the default shipping bin at this location for this
                         ' document. Failing that, they take the first allowed bin for the part and
                         ' row.
-                        intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.strDocId = strDocId And x.bitDefaultShipping)
+                        intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.strDocId = strDocId And x.bitDefault)
                         If intMatch < 0 Then
                             intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.intRowId = PreviousRow)
                             If intMatch < 0 Then
-                                If listInvBinExt.Where(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.intRowId = PreviousRow And x.bitDefaultShipping).Count = 1 Then
+                                If listInvBinExt.Where(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.intRowId = PreviousRow And x.bitDefault).Count = 1 Then
                                     intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.intRowId = PreviousRow)
                                 End If
                             End If
@@ -205,11 +205,11 @@ Partial Friend Class frmPurchases
                                 End If
                             End If
                         ElseIf TransactionType = PurchaseType.PurchaseReturns Then
-                            intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.strDocId = strDocId And x.bitDefaultShipping)
+                            intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin And x.intRowId = PreviousRow And x.strDocId = strDocId And x.bitDefault)
                             If intMatch < 0 Then
                                 intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.strLocName = strPreviousBin)
                                 If intMatch < 0 Then
-                                    If listInvBinExt.Where(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.bitDefaultShipping).Count = 1 Then
+                                    If listInvBinExt.Where(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True And x.bitDefault).Count = 1 Then
                                         intMatch = listInvBinExt.FindIndex(Function(x) x.strPartNumber = strPreviousPartNum And x.bitAllowed = True)
                                     End If
                                 End If

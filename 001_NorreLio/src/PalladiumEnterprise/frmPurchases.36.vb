@@ -143,6 +143,13 @@ Public Class ClPurchasePrice
     Friend PartNumber As String
     Friend uidPriceBasedID As String
     Friend PricelistTypeId As Integer
+
+    ''' <summary>The price base (uidPriceBasedID) as the pricelist updates compare it.</summary>
+    Friend ReadOnly Property PriceBaseId As Guid
+        Get
+            Return New Guid(uidPriceBasedID)
+        End Get
+    End Property
     Friend blnRowValueChanged As Boolean
 
 End Class

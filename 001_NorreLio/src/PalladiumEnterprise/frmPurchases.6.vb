@@ -563,7 +563,7 @@ Partial Class frmPurchases
                                 cmdItemAvailableQty.Parameters.AddWithValue("@SQNumber", CStr(frmFrmAdditional.flxAdjustment(lgLoop, 0))).SqlDbType = SqlDbType.NVarChar
                                 cmdItemAvailableQty.Parameters.AddWithValue("@SQLocation", CStr(frmFrmAdditional.flxAdjustment(lgLoop, 1))).SqlDbType = SqlDbType.NVarChar
                                 Using dr As SqlDataReader = cmdItemAvailableQty.ExecuteReader(CommandBehavior.SingleRow)
-                                    If dr.HasRows = False Then Throw New Global.Palladium.Common.Helpers.InventoryNotFoundException("Item not found for part: " & CStr(frmFrmAdditional.flxAdjustment(lgLoop, 0)))
+                                    If dr.HasRows = False Then Throw New NorreLio.Palladium.Common.Settings.InventoryNotFoundException("Item not found for part: " & CStr(frmFrmAdditional.flxAdjustment(lgLoop, 0)))
                                     dr.Read()
                                     decOnHand = dr.Item(0)
                                     dr.Close()

@@ -103,5 +103,37 @@ Partial Friend Class frmPurchases
         BinSelected = 62
         LocationName = 63
     End Enum
+    ''' <summary>
+    ''' The document type an authorisation is tracked under (clAuthTrack.DocType, an AuthType
+    ''' number): a purchase line, also when it comes from a requisition turned into an order.
+    ''' </summary>
+    Private Enum DocType
+        Purchases = mEntEnums.AuthType.Purchases
+        RQPO = mEntEnums.AuthType.Purchases
+    End Enum
+
+    ''' <summary>tblPricelists.intPricelistType, as the job close reads the same lists (0 to 4).</summary>
+    Private Enum PriceListType
+        ManualPricelist = 0
+        OurListPricelist = 1
+        OurListDetailPricelist = 2
+        LinkedPricelist = 3
+        LinkedDetailPricelist = 4
+    End Enum
+
+    ''' <summary>tblPricelistsItemsMaster.intType of the lists marked up by item (the queries' @SqlType2, @SqlType4).</summary>
+    Private Enum PricelistItemType
+        ItemCode = 2
+        SupplierItemNumber = 4
+    End Enum
+
+    ''' <summary>tblPricelists.intRoundPrices, as the job close rounds by it.</summary>
+    Private Enum PricelistRoundPriceEnum
+        Natural = 0
+        FivecentDivision = 1
+        TwoDecimals = 2
+        ThreeDecimals = 3
+        HalfDollarDivision = 4
+    End Enum
 End Class
 End Namespace

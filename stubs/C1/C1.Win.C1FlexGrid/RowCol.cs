@@ -339,6 +339,9 @@ namespace C1.Win.C1FlexGrid
         internal RowCollection(C1FlexGrid grid) : base(grid) { DefaultSize = 20; }
         internal override Row Create() => new Row();
 
+        /// <summary>Appends count rows.</summary>
+        public void Add(int count) { for (int i = 0; i < count; i++) Add(); }
+
         public Row InsertNode(int index, int level)
         {
             var r = Insert(index);
