@@ -340,9 +340,6 @@ namespace C1.Win.C1FlexGrid
         internal override Row Create() => new Row();
         public void Add(int count) { for (int i = 0; i < count; i++) Add(); }
 
-        /// <summary>Appends count rows.</summary>
-        public void Add(int count) { for (int i = 0; i < count; i++) Add(); }
-
         public Row InsertNode(int index, int level)
         {
             var r = Insert(index);
