@@ -268,5 +268,26 @@ Partial Friend Class frmPurchases
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The requisition or order report's data for the document shown, as the invoice's is filled:
+    ''' its header first, then its lines, its vendor and the company logo (shown when DisplayLogo).
+    ''' </summary>
+    Private Function uFillData(ByVal DisplayLogo As Boolean) As dsPurchases
+        Dim oDS As New dsPurchases
+        Dim oHdrCmd As New SqlCommand("SELECT * FROM tblOrderDocP WHERE strOrdPDocID = @SQDocNumber", cn)
+        oHdrCmd.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
+        Dim oDetCmd As New SqlCommand("SELECT * FROM tblOrderDocPDT WHERE strOrdPDocID = @SQDocNumber ORDER BY intLineNo", cn)
+        oDetCmd.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
+        Dim oVendCmd As New SqlCommand("SELECT * FROM tblVendors WHERE strVendName = @SQVendor", cn)
+        oVendCmd.Parameters.AddWithValue("@SQVendor", txtVendNumber.Text)
+        Dim oLogoCmd As New SqlCommand("SELECT imgLogo, @SQbitDisplayLogo AS bitDisplayLogo FROM tblCompany", cn)
+        oLogoCmd.Parameters.AddWithValue("@SQbitDisplayLogo", DisplayLogo)
+        Call New SqlDataAdapter(oHdrCmd).Fill(oDS, "tblOrderDocP")
+        Call New SqlDataAdapter(oDetCmd).Fill(oDS, "tblOrderDocPDT")
+        Call New SqlDataAdapter(oVendCmd).Fill(oDS, "tblVendors")
+        Call New SqlDataAdapter(oLogoCmd).Fill(oDS, "tblCompany")
+        Return oDS
+    End Function
+
 End Class
 End Namespace
