@@ -315,7 +315,7 @@ Partial Class frmPurchases
                                                 intCorrectNumberPartFromLotNumber += 1
                                             End If
 
-                                            cls1(i).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intFormat, intCorrectNumberPartFromLotNumber, Nothing)
+                                            cls1(i).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intFormat, intCorrectNumberPartFromLotNumber)
                                         End If
                                     Next i
                                 End If
