@@ -96,8 +96,8 @@ Partial Public Class frmAccounts
         End Try
         Dim blnCurrent As Boolean = cboYear.SelectedIndex <> 1
         btnNew.Enabled = blnCurrent
-        btnCopy.Enabled = blnCurrent
         btnDelete.Enabled = blnCurrent
+        btnCopy.Visible = Not blnCurrent
         tslStatus.Text = lvwAccounts.Items.Count & " accounts"
     End Sub
 
@@ -156,11 +156,14 @@ Partial Public Class frmAccounts
         If lvwAccounts.SelectedItems.Count = 0 OrElse Not PL_DepartmentsEnabled Then Exit Sub
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
-            Dim cmd As New SqlCommand("SELECT D.intDept, D.strDesc FROM tblAccountsDEPT A INNER JOIN tblDepartments D ON D.intDept = A.intDept WHERE A.intGLNumber = @SQGLNumber ORDER BY D.intDept", cn)
+            Dim cmd As New SqlCommand("SELECT D.intDept, D.strDesc, ISNULL(A.decBalance, 0), ISNULL(A.decBalanceF, 0) FROM " & If(cboYear.SelectedIndex = 1, "tblAccountsDeptLY", "tblAccountsDept") & " A INNER JOIN tblDepartments D ON D.intDept = A.intDept WHERE A.intGLNumber = @SQGLNumber ORDER BY D.intDept", cn)
             cmd.Parameters.AddWithValue("@SQGLNumber", lvwAccounts.SelectedItems(0).Text)
             Using dr As SqlDataReader = cmd.ExecuteReader
                 While dr.Read
-                    lvwDepartments.Items.Add(CStr(dr(0))).SubItems.Add(CStr(dr(1)))
+                    Dim li As ListViewItem = lvwDepartments.Items.Add(CStr(dr(0)))
+                    li.SubItems.Add(CStr(dr(1)))
+                    li.SubItems.Add(Format(CDec(dr(2)), "#,##0.00"))
+                    li.SubItems.Add(If(CDec(dr(3)) = 0, "", Format(CDec(dr(3)), "#,##0.00")))
                 End While
             End Using
         Catch ex As Exception
@@ -176,16 +179,6 @@ Partial Public Class frmAccounts
     ''' reads it).
     ''' </summary>
     Private Sub btnNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNew.Click
-        AddAccount(Nothing)
-    End Sub
-
-    ''' <summary>Adds an account with the selected one's description, type, class and options.</summary>
-    Private Sub btnCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCopy.Click
-        If lvwAccounts.SelectedItems.Count = 0 Then Exit Sub
-        AddAccount(lvwAccounts.SelectedItems(0))
-    End Sub
-
-    Private Sub AddAccount(ByVal liCopy As ListViewItem)
         AccountNumberAdded = ""
         Dim dlgResult As DialogResult
         Do
@@ -199,18 +192,7 @@ Partial Public Class frmAccounts
                     ErrorDialog.Show(ex, Me, False)
                     Exit Sub
                 End Try
-                If liCopy IsNot Nothing Then
-                    frm.txtDesc.Text = liCopy.SubItems(clhDesc.Index).Text
-                    Select Case CInt(liCopy.SubItems(clhGroupCode.Index).Text)
-                        Case 2 : frm.optSubAcct.Checked = True
-                        Case 3 : frm.optSubTotal.Checked = True
-                        Case 4 : frm.optGroupHead.Checked = True
-                        Case 5 : frm.optGroupTotal.Checked = True
-                        Case Else : frm.optFull.Checked = True
-                    End Select
-                Else
-                    frm.optFull.Checked = True
-                End If
+                frm.optFull.Checked = True
                 dlgResult = frm.ShowDialog(Me)
                 If dlgResult <> DialogResult.OK AndAlso dlgResult <> DialogResult.Retry Then Exit Do
                 If Not SaveAccount(frm, True) Then Exit Do
@@ -221,6 +203,36 @@ Partial Public Class frmAccounts
             MainForm.RefreshAllForms()
             If mSysVariables.PL_VPNModeOn Then RefreshForm()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Copies to the previous year's chart (tblAccountsLY) the current accounts it lacks, with their
+    ''' descriptions, types, classes and options and no balances (shown with the previous year).
+    ''' </summary>
+    Private Sub btnCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCopy.Click
+        Const strColumns As String = "intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, bitInactive, bitBank, bitRecon, strField1, strField2, strField3, strField4, strField5, strField6, bitAllowCenters, intCheqNumber, strCurrency"
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim intCopied As Integer = New SqlCommand("INSERT INTO tblAccountsLY (" & strColumns & ") SELECT " & strColumns & " FROM tblAccounts A WHERE NOT EXISTS (SELECT 1 FROM tblAccountsLY L WHERE L.intGLNumber = A.intGLNumber)", cn).ExecuteNonQuery()
+            tslStatus.Text = intCopied & " accounts copied to the previous year"
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        DoSearch(txtSearch.Text)
+    End Sub
+
+    ''' <summary>Sets which users may post to a range of accounts at once (ucGlobalAccountSecurityEnable, hosted in a dialog).</summary>
+    Private Sub btnGlobalSecurity_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGlobalSecurity.Click
+        Try
+            Using frm As New Form With {.Text = btnGlobalSecurity.Text, .ClientSize = New Size(760, 520), .StartPosition = FormStartPosition.CenterParent, .ShowInTaskbar = False}
+                frm.Controls.Add(New Integration.ElementHost With {.Dock = DockStyle.Fill, .Child = New ucGlobalAccountSecurityEnable})
+                If frm.ShowDialog(Me) = DialogResult.OK Then RefreshForm()
+            End Using
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
     End Sub
 
     ''' <summary>
@@ -238,19 +250,28 @@ Partial Public Class frmAccounts
         Using frm As New frmAccount
             frm.blnIsNew = False
             frm.mskAccountNumber.Enabled = False
-            frm.mskAccountNumber.Text = strAccount
             frm.txtDesc.Text = lvwAccounts.SelectedItems(0).SubItems(clhDesc.Index).Text
-            frm.RefreshFormAfterEditSegmentCodes()
-            If cn.State <> ConnectionState.Closed Then cn.Close()
-            If frm.oFileList Is Nothing Then Exit Sub ' the card refused the account
-            frm.nudOpenBalanceHome.Enabled = False
-            frm.nudOpenBalanceF.Enabled = False
-            Try
-                FillUsers(frm, strAccount)
-            Catch ex As Exception
-                ErrorDialog.Show(ex, Me, False)
-                Exit Sub
-            End Try
+            ' The number goes in after the card's own Load, which puts the company's account-number
+            ' format in the mask (setting a mask clears the text); the card then loads the account.
+            AddHandler frm.Load,
+                Sub()
+                    frm.mskAccountNumber.Text = strAccount
+                    frm.RefreshFormAfterEditSegmentCodes()
+                    If frm.oFileList Is Nothing Then ' the card refused the account
+                        frm.DialogResult = DialogResult.Cancel
+                        frm.Close()
+                        Exit Sub
+                    End If
+                    frm.nudOpenBalanceHome.Enabled = False
+                    frm.nudOpenBalanceF.Enabled = False
+                    Try
+                        FillUsers(frm, strAccount)
+                    Catch ex As Exception
+                        ErrorDialog.Show(ex, Me, False)
+                        frm.DialogResult = DialogResult.Cancel
+                        frm.Close()
+                    End Try
+                End Sub
             If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
             If Not SaveAccount(frm, False) Then Exit Sub
         End Using
@@ -273,7 +294,7 @@ Partial Public Class frmAccounts
                 If Not dr.Read Then Throw New AccountNotFoundException(strAccount)
                 If CBool(dr(0)) OrElse CDec(dr(1)) <> 0 OrElse CDec(dr(2)) <> 0 Then Throw New InvalidUserOperationException("Account " & strAccount & " is in use and cannot be deleted. Make it inactive instead.")
             End Using
-            For Each strTable As String In {"tblAccounts", "tblAccountsLY", "tblBankRecAccts", "tblAcctBudgets", "tblAccountsSec", "tblAccountsDEPT", "tblAccountF"}
+            For Each strTable As String In {"tblAccounts", "tblAccountsLY", "tblBankRecAccts", "tblAcctBudgets", "tblAccountsSec", "tblAccountsDept", "tblAccountF"}
                 Dim cmdDel As New SqlCommand("DELETE FROM " & strTable & " WHERE intGLNumber = @SQGLNumber", cn, tr)
                 cmdDel.Parameters.AddWithValue("@SQGLNumber", strAccount)
                 cmdDel.ExecuteNonQuery()
@@ -376,7 +397,7 @@ Partial Public Class frmAccounts
             Next
             cmd.ExecuteNonQuery()
 
-            For Each strTable As String In {"tblBankRecAccts", "tblAcctBudgets", "tblAccountsSec", "tblAccountsDEPT", "tblAccountF"}
+            For Each strTable As String In {"tblBankRecAccts", "tblAcctBudgets", "tblAccountsSec", "tblAccountF"}
                 Dim cmdDel As New SqlCommand("DELETE FROM " & strTable & " WHERE intGLNumber = @SQGLNumber", cn, tr)
                 cmdDel.Parameters.AddWithValue("@SQGLNumber", strAccount)
                 cmdDel.ExecuteNonQuery()
@@ -405,8 +426,10 @@ Partial Public Class frmAccounts
                     cmdSec.ExecuteNonQuery()
                 Next
             End If
-            For Each li As ListViewItem In frm.lvwDepartments.CheckedItems
-                Dim cmdDept As New SqlCommand("INSERT INTO tblAccountsDEPT (intGLNumber, intDept) VALUES (@SQGLNumber, @SQDept)", cn, tr)
+            ' A department kept keeps its balances; one unticked is dropped, one ticked is added.
+            For Each li As ListViewItem In frm.lvwDepartments.Items
+                Dim cmdDept As New SqlCommand(If(li.Checked, "INSERT INTO tblAccountsDept (intGLNumber, intDept) SELECT @SQGLNumber, @SQDept WHERE NOT EXISTS (SELECT 1 FROM tblAccountsDept WHERE intGLNumber = @SQGLNumber AND intDept = @SQDept)",
+                                                                "DELETE FROM tblAccountsDept WHERE intGLNumber = @SQGLNumber AND intDept = @SQDept"), cn, tr)
                 cmdDept.Parameters.AddWithValue("@SQGLNumber", strAccount)
                 cmdDept.Parameters.AddWithValue("@SQDept", CInt(li.Text))
                 cmdDept.ExecuteNonQuery()

@@ -71,6 +71,39 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub EditSavesTheCardsChangesAndRefusesTheEarningsAccounts()
+            Dim strCompany As String = CreateSampleCompany(server)
+            Dim lstDialogs As New List(Of String)
+            Using main As New frmMain, frm As New frmAccounts
+                mSystemVariables.MainForm = main
+                frm.Show()
+                For Each strAccount As String In {"6000", "3100"} ' an expense account, the current earnings
+                    frm.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = strAccount).Selected = True
+                    DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
+                        Function(dlg)
+                            lstDialogs.Add(dlg.GetType().Name & If(TypeOf dlg Is frmErrorDialog, ":" & DirectCast(dlg, frmErrorDialog).lblErrorMessage.Text, ""))
+                            If TypeOf dlg Is frmErrorDialog Then
+                                dlg.DialogResult = DialogResult.OK
+                                Return True
+                            End If
+                            Dim card As frmAccount = TryCast(dlg, frmAccount)
+                            If card Is Nothing OrElse card.txtDesc.Text <> "General Expenses" Then Return False
+                            card.txtDesc.Text = "Office Expenses"
+                            card.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                Next
+                Assert.Equal("Office Expenses", frm.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "6000").SubItems(1).Text)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal({"frmAccount", "frmErrorDialog:Current Earnings and Retained Earnings are system accounts. No user options are allowed."}, lstDialogs.ToArray())
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strDesc + '|' + CAST(intAccClass AS nvarchar(10)) FROM tblAccounts WHERE intGLNumber = '6000'", cn)
+                cn.Open()
+                Assert.Equal("Office Expenses|37", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub DeleteRefusesAnAccountWithPostingsOrALinkAndRemovesAnUnusedOne()
             Dim strCompany As String = CreateSampleCompany(server,
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitUsed) VALUES ('1060', 'Petty Cash', 1, 1, 1, 'ZAR', 1), ('1070', 'Spare Cash', 1, 1, 1, 'ZAR', 0)")
