@@ -65,6 +65,21 @@ Namespace Forms
                     Assert.Single(lstErrors)
                     Assert.False(frm.btnRecord.Enabled) ' locked after recording
                     Assert.Equal("DP-000000001", frm.txtDocNumber.Text)
+
+                    ' Opened again through the deposit slip picker, the slip shows what was recorded.
+                    frm.btnNew.PerformClick()
+                    DialogPlay.Play(Sub() frm.btnOpen.PerformClick(),
+                        Function(dlg)
+                            Dim picker As frmDepositPicker = TryCast(dlg, frmDepositPicker)
+                            If picker Is Nothing OrElse picker.lvwDeposits.Items.Count = 0 Then Return picker IsNot Nothing
+                            picker.lvwDeposits.Items(0).Selected = True
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Equal({"DP-000000001", "1050|300.00", "000123|100.00", "2|R100 Notes|200.00"},
+                                 {frm.txtDocNumber.Text, String.Format("{0}|{1:0.00}", frm.flxAccounts(1, 1), frm.flxAccounts(1, 3)),
+                                  String.Format("{0}|{1:0.00}", frm.flxCheques(1, 1), frm.flxCheques(1, 3)),
+                                  String.Format("{0}|{1}|{2:0.00}", frm.flxCash(1, 0), frm.flxCash(1, 1), frm.flxCash(1, 2))})
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
