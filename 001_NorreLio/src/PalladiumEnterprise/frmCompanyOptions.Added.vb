@@ -334,8 +334,8 @@ Partial Public Class frmCompanyOptions
                 txtERDatabase.Text = o("strEasyRosterDatabase")
                 chkTrackBudgetsonPurchaseRequisitions.Checked = o("bitTrackBudgetsonPurchaseRequisitions")
                 cboCurrencyDecimal.SelectedIndex = If(CBool(o("bitCurrencyHasDecimal")), 1, 0)
-                txtAirPassword.Text = oEnc.uDecryptString(o("strAirPassword"), "Airtime")
-                txtAirKey.Text = oEnc.uDecryptString(o("strAirKey"), "Airtime")
+                txtAirPassword.Text = AirtimeText(o("strAirPassword"))
+                txtAirKey.Text = AirtimeText(o("strAirKey"))
             End If
 
             o = ReadRow("SELECT * FROM tblSMSControl")
@@ -778,6 +778,18 @@ Partial Public Class frmCompanyOptions
             End While
         End Using
     End Sub
+
+    ''' <summary>
+    ''' An airtime password or key as the save stored it (uEncryptString); a value stored some other
+    ''' way is shown as it is.
+    ''' </summary>
+    Private Function AirtimeText(ByVal value As Object) As String
+        Try
+            Return oEnc.uDecryptString(value, "Airtime")
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is Security.Cryptography.CryptographicException
+            Return CStr(value)
+        End Try
+    End Function
 
     ''' <summary>
     ''' A stored number kept within the box's range; the box keeps its default for none.
