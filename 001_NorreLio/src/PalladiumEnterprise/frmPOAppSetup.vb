@@ -31,10 +31,10 @@ Partial Public Class frmPOAppSetup
     ''' </summary>
     Dim theuser As String
     ''' <summary>
-    ''' This stays Nothing until code assigns it, so any member read before that point throws
-    ''' NullReferenceException. The file-level Imports of ClPOApprovers lets that class's shared and
-    ''' nested members be named here without the class prefix.
+    ''' The approvals data the form reads and saves through, there from the form's start. The
+    ''' file-level Imports of ClPOApprovers lets that class's shared and nested members be named here
+    ''' without the class prefix.
     ''' </summary>
-    Dim oPOapprovers As ClPOApprovers
+    Dim oPOapprovers As New ClPOApprovers
 End Class
 End Namespace
