@@ -584,6 +584,7 @@ Partial Class frmUserEditAdmin
         Me.cboGLSecuritySegmentCode.Location = New System.Drawing.Point(8, 3806)
         Me.TabPage1.Controls.Add(Me.cboGLSecuritySegmentCode)
         Me.cboGLSecuritySegment.Name = "cboGLSecuritySegment"
+        Me.cboGLSecuritySegment.Items.AddRange(New Object() {"- Select -"})
         Me.cboGLSecuritySegment.Location = New System.Drawing.Point(8, 3832)
         Me.TabPage1.Controls.Add(Me.cboGLSecuritySegment)
         Me.txtPY.Name = "txtPY"

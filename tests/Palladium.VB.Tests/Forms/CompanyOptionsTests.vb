@@ -24,12 +24,10 @@ Namespace Forms
         ''' </summary>
         <Fact>
         Public Sub ChangedOptionIsSavedAndShownAgainAndNumberingIsKept()
-            Dim strCompany As String = server.CreateCompany()
+            Dim strCompany As String = server.CreateSampleCompany()
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
-                Call New CASSBAS(cn, "InstallCompany").RunScript()
-                ' The save reads the stored depreciation method, which the sample row leaves empty (#34).
-                Using cmd As New SqlCommand("INSERT INTO tblLastIDs (lngInvNumber) VALUES (1000); UPDATE tblCoOpts SET intDepreciationCalculationMethod = 0", cn)
+                Using cmd As New SqlCommand("UPDATE tblLastIDs SET lngInvNumber = 1000", cn)
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
@@ -39,7 +37,7 @@ Namespace Forms
             Using frm As New frmCompanyOptions
                 frm.Show()
                 Assert.Equal(1001D, frm.nudInvoices.Value)
-                ' What the sample company leaves unset and the save asks for (#34).
+                ' What the save asks for and the sample company leaves to the user.
                 frm.chkDisableSMS.Checked = False
                 frm.chkDisablePOS.Checked = False
                 frm.optPOSEQuantityOnly.Checked = True
