@@ -572,5 +572,120 @@ Partial Public Class frmSales
         flxSales.Rows.Remove(args.Row)
         flxSales_AfterDeleteRow(flxSales, args)
     End Sub
+
+    ''' <summary>
+    ''' The stock figures of a line's item at its warehouse (columns 1 and 3) in lblWHInfo, as the
+    ''' purchase form shows them; this form has no cost boxes. Nothing when the line has no warehouse.
+    ''' </summary>
+    Private Sub GetWarehouseDetails(intRow As Integer)
+        If flxSales(intRow, 3) IsNot Nothing AndAlso CStr(flxSales(intRow, 3)).Length <> 0 Then
+            ' ConnectionClosed records whether this method opened the shared connection. The
+            ' Finally block closes the connection only in that case, so a connection the caller
+            ' already had open stays open.
+            Dim ConnectionClosed As Boolean = True
+            Try
+                If mSystemVariables.cn.State <> ConnectionState.Open Then
+                    mSystemVariables.cn.Open()
+                Else
+                    ConnectionClosed = False
+                End If
+                ' Transfer Orders nets the remaining quantity on uncleared transfer orders:
+                ' outgoing from this location counts negative, incoming positive. For example, 5
+                ' going out and 3 coming in gives -2. GIT nets uncleared warehouse transfers the
+                ' same way. Each inner ISNULL(SUM) always returns a row, so both columns come back
+                ' as numbers, never NULL.
+                Dim cmd As New SqlCommand("SELECT tblInvExt.strLocName ,tblInvExt.decAvail ,tblInvExt.decOnHand ,tblInvLoc.intType ,ISNULL(( " & _
+                                          "SELECT COUNT(tblInvLocSec.strLocName) FROM tblInvLocSec (NOLOCK) " & _
+                                          "WHERE tblInvLocSec.strLocName = tblInvLoc.strLocName), 0) ,ISNULL(tblInvLocSec.strUserName, '') ,tblInvExt.decAlloc ,tblInvExt.decOnOrder " & _
+                                            ",tblInvExt.decManuf " & _
+                                          ",( " & _
+                                          "SELECT SUM(QTY) FROM( " & _
+                                          "SELECT (ISNULL(SUM(DT.decQtyRemaining), 0) * -1) AS QTY FROM tblInvTrfOrdDoc (NOLOCK) DOC INNER JOIN tblInvTrfOrdDocDT (NOLOCK) DT ON DOC.strInvTrfOrdDocID = DT.strInvTrfOrdDocID WHERE DOC.bitCleared = 0 AND DOC.strLocName = @SQstrLocName AND DT.strPartNumber = @SQstrPartNumber " & _
+                                          "UNION ALL " & _
+                                          "SELECT ISNULL(SUM(DT.decQtyRemaining), 0) AS QTY FROM tblInvTrfOrdDoc (NOLOCK) DOC INNER JOIN tblInvTrfOrdDocDT (NOLOCK) DT ON DOC.strInvTrfOrdDocID = DT.strInvTrfOrdDocID WHERE DOC.bitCleared = 0 AND DOC.strToLocName = @SQstrLocName AND DT.strPartNumber = @SQstrPartNumber " & _
+                                          ") AS Result1 " & _
+                                          ") AS [Transfer Orders] " & _
+                                          ",( " & _
+                                          "SELECT SUM(QTY) FROM ( " & _
+                                          "SELECT (ISNULL(SUM(DT.decQty), 0) *-1) AS QTY FROM tblInvTrfDoc (NOLOCK) DOC INNER JOIN tblInvTrfDocDT (NOLOCK) DT ON DOC.strTrfDocID = DT.strTrfDocID WHERE bitWarehouseTrf = 1 AND bitCleared = 0 AND strFromLoc = @SQstrLocName AND DT.strPartNumber = @SQstrPartNumber " & _
+                                          "UNION ALL SELECT ISNULL(SUM(DT.decQty), 0) AS QTY FROM tblInvTrfDoc (NOLOCK) DOC INNER JOIN tblInvTrfDocDT (NOLOCK) DT ON DOC.strTrfDocID = DT.strTrfDocID WHERE bitWarehouseTrf = 1 AND bitCleared = 0 AND strToLoc = @SQstrLocName AND DT.strPartNumber = @SQstrPartNumber " & _
+                                          ") AS Result2 " & _
+                                          ") AS [GIT] " & _
+                                          "FROM tblInvExt (NOLOCK) " & _
+                                          "INNER JOIN tblInvLoc (NOLOCK) ON tblInvExt.strLocName = tblInvLoc.strLocName LEFT JOIN tblInvLocSec (NOLOCK) ON tblInvLoc.strLocName = tblInvLocSec.strLocName " & _
+                                          "WHERE tblInvExt.strPartNumber = @SQstrPartNumber AND tblInvExt.strLocName = @SQstrLocName", mSystemVariables.cn)
+                cmd.Parameters.AddWithValue("@SQstrPartNumber", CStr(flxSales(intRow, 1)))
+                cmd.Parameters.AddWithValue("@SQstrLocName", CStr(flxSales(intRow, 3)))
+                Dim strWarehouseAvailable As String = String.Empty
+                Dim AvailQty As Decimal = 0
+                Dim OnHandQty As Decimal = 0
+                Dim SalesOrderQty As Decimal = 0
+                Dim PurchaseOrderQty As Decimal = 0
+                Dim ManufactureOrderQty As Decimal = 0
+                Dim TransferQty As Decimal = 0
+                Dim GoodsInTransitQty As Decimal = 0
+                Dim HasRows As Boolean = False
+                Using reader As SqlDataReader = cmd.ExecuteReader
+                    If reader.HasRows Then
+                        reader.Read()
+                        HasRows = reader.HasRows
+                        ' Fields are read by position in the select list, so reordering the
+                        ' columns changes what each figure shows. decAlloc is shown as Sales Order
+                        ' and decOnOrder as Purchase Order. Only the first row is read, even
+                        ' though the LEFT JOIN to tblInvLocSec can return several rows for one
+                        ' location.
+                        AvailQty = reader(1)
+                        SalesOrderQty = reader(6)
+                        OnHandQty = reader(2)
+                        PurchaseOrderQty = reader(7)
+                        ManufactureOrderQty = reader(8)
+                        TransferQty = reader("Transfer Orders")
+                        GoodsInTransitQty = reader("GIT")
+                        reader.Close()
+                    End If
+                End Using
+
+                ' A net incoming transfer is taken off the Purchase Order figure. A net outgoing
+                ' one is added to Sales Order; with Sales Order 10 and transfers -4, the label
+                ' shows 6.
+                If HasRows Then
+                    If TransferQty > 0 Then
+                        PurchaseOrderQty -= TransferQty
+                    End If
+                    If TransferQty < 0 Then
+                        SalesOrderQty += TransferQty
+                    End If
+                    ' Net outgoing goods in transit are shown as zero rather than as a negative
+                    ' figure.
+                    If GoodsInTransitQty < 0 Then GoodsInTransitQty = 0
+                    ' Manufacture is placeholder {5} but sits before On Hand {3} in the text, so
+                    ' the argument order differs from the display order.
+                    lblWHInfo.Text = String.Format("Warehouse:  {0} - Available: {1:N2}  Sales Order: {2:N2}  Manufacture: {5:N2}  On Hand: {3:N2}  Purchase Order: {4:N2} Transfer Order: {6:N2} Goods In Transit: {7:N2}",
+                                                   CStr(flxSales(intRow, 3)), AvailQty, SalesOrderQty, OnHandQty, PurchaseOrderQty, ManufactureOrderQty, TransferQty, GoodsInTransitQty)
+                Else
+                    lblWHInfo.Text = String.Empty
+                End If
+            Catch ex As Exception
+            Finally
+                Try
+                    If mSystemVariables.cn.State <> ConnectionState.Closed And ConnectionClosed = True Then
+                        mSystemVariables.cn.Close()
+                    End If
+                Catch
+                End Try
+            End Try
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The item grid's serial/lot column shown or hidden, as the sales view model's layouts have it.
+    ''' </summary>
+    Private Sub GridResetDefault()
+        flxSales.Cols(SalesFieldIndex.SerialNo).Visible = False
+    End Sub
+
+    Private Sub GridResetSerialNumbers()
+        flxSales.Cols(SalesFieldIndex.SerialNo).Visible = True
+    End Sub
 End Class
 End Namespace
