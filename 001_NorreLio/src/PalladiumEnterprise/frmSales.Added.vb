@@ -687,5 +687,43 @@ Partial Public Class frmSales
     Private Sub GridResetSerialNumbers()
         flxSales.Cols(SalesFieldIndex.SerialNo).Visible = True
     End Sub
+
+    ''' <summary>
+    ''' Whether any buyout line (item type 11) is costed at zero or less: recording refuses the
+    ''' document then (strZeroCostBOItems).
+    ''' </summary>
+    Private Function ZeroCostBOItems() As Boolean
+        For intRow As Integer = 1 To flxSales.Rows.Count - 1
+            If Len(CStr(flxSales(intRow, COL_PARTNO))) = 0 Then Continue For
+            If CInt(Val(flxSales(intRow, COL_TYPE))) = 11 AndAlso CDec(Val(flxSales(intRow, COL_UNIT_COST))) <= 0 Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Adds the instalment sale's finance charge line (the finance charge service at the amount, with
+    ''' the instalment sale tax code) through the grid's own edit handling, as the contract billing
+    ''' invoices add theirs; returns its row, or 0 when it could not be written.
+    ''' </summary>
+    Private Function WriteISFinChrgeEntry(ByVal partNumber As String, ByVal amount As Decimal, ByVal dueDate As Date) As Long
+        Try
+            ValidateGridAddNewIfNeeded(blnIgnoreRecordFlag:=True)
+            Dim intNewRow As Integer = flxSales.Rows.Count - 1
+
+            flxSales(intNewRow, COL_PARTNO) = partNumber
+            FlxAfterEdit(COL_PARTNO, intNewRow)
+
+            flxSales(intNewRow, COL_SEL_PRICE) = amount
+            FlxAfterEdit(COL_SEL_PRICE, intNewRow)
+
+            flxSales(intNewRow, COL_TAX_CODE) = strInstallSaleTaxCode
+            FlxAfterEdit(COL_TAX_CODE, intNewRow)
+
+            Return intNewRow
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+            Return 0
+        End Try
+    End Function
 End Class
 End Namespace
