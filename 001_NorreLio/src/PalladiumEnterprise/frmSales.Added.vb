@@ -725,5 +725,85 @@ Partial Public Class frmSales
             Return 0
         End Try
     End Function
+
+    ''' <summary>
+    ''' Upsell items, written after the contract billing invoices' own on this form's grid. Every call
+    ''' enables the upsell button when any line's item has upsell items (tblInvUpsell); with
+    ''' blnCheckUpsellExistOnly that is all (it opens and closes cn itself). Otherwise each upsell
+    ''' item of strPartNumber priced on the customer's price list at the document date is offered, and
+    ''' each one accepted is added as the upsell button adds its items (location, tax code, quantity,
+    ''' proportionate to decQuantityUpsell where the item says so).
+    ''' </summary>
+    Private Sub FetchUpsellItems(ByVal strPartNumber As String, ByVal blnCheckUpsellExistOnly As Boolean, Optional ByVal intRow As Integer = 0)
+        If blnUpsellItemLoad Then Exit Sub
+        Try
+            If blnCheckUpsellExistOnly AndAlso cn.State <> ConnectionState.Open Then cn.Open()
+
+            btnUpsellItem.Enabled = False
+            Dim cmdCount As New SqlCommand() With {.Connection = cn}
+            Dim lstTerms As New List(Of String)
+            For l As Integer = 1 To flxSales.Rows.Count - 1
+                If Len(CStr(flxSales.Item(l, COL_PARTNO))) > 0 Then
+                    lstTerms.Add("strPartNumber = @SQstrPartNumber" & l)
+                    cmdCount.Parameters.AddWithValue("@SQstrPartNumber" & l, CStr(flxSales.Item(l, COL_PARTNO)))
+                End If
+            Next
+            If lstTerms.Count = 0 Then Exit Sub
+            cmdCount.CommandText = "SELECT COUNT(strPartItemNumber) FROM tblInvUpsell WHERE (" & String.Join(" OR ", lstTerms) & ")"
+            If CInt(cmdCount.ExecuteScalar()) > 0 Then btnUpsellItem.Enabled = True
+
+            If blnCheckUpsellExistOnly Then Exit Sub
+
+            Dim cmdUpsell As New SqlCommand("SELECT tblInvUpsell.strPartItemNumber, tblInv.strDesc, tblInvUpSell.intQtyToUse, tblInvPrice.decSelling, tblInvUpsell.bitUseProportionateQty" _
+                & " FROM tblInvUpsell" _
+                & " LEFT OUTER JOIN tblInv ON tblInvUpsell.strPartItemNumber = tblInv.strPartNumber" _
+                & " LEFT OUTER JOIN tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber" _
+                & " LEFT OUTER JOIN tblPriceListsByDate ON tblInvPrice.uidPriceBasedID = tblPriceListsByDate.uidPriceBasedID and tblInvPrice.strPricelist = tblPriceListsByDate.strPricelist" _
+                & " WHERE (tblInvPrice.strPricelist IN (ISNULL((SELECT strPriceList FROM tblCustomers WHERE strCustName = @SQstrCustName), 'REGULAR')))" _
+                & " AND (CAST(@SQdteDocDate as DATE) between tblPriceListsByDate.dteStartDate and tblPriceListsByDate.dteFinishDate)" _
+                & " AND (tblInvUpsell.strPartNumber = @SQstrPartNumber)" _
+                & " ORDER BY tblInvUpsell.strPartItemNumber", cn)
+            cmdUpsell.Parameters.AddWithValue("@SQstrPartNumber", strPartNumber)
+            cmdUpsell.Parameters.AddWithValue("@SQstrCustName", txtCustNumber.Text)
+            cmdUpsell.Parameters.AddWithValue("@SQdteDocDate", CDate(dtpDocDate.Value))
+
+            Dim oUpsellItems As New List(Of Tuple(Of String, String, Decimal, Decimal))
+            Using reader As SqlDataReader = cmdUpsell.ExecuteReader()
+                While reader.Read()
+                    Dim decQty As Decimal = CDec(reader(2))
+                    If CBool(reader(4)) Then decQty *= decQuantityUpsell
+                    oUpsellItems.Add(Tuple.Create(CStr(reader(0)), CStr(reader(1)), decQty, CDec(reader(3))))
+                End While
+                reader.Close()
+            End Using
+
+            blnUpsellItemLoad = True
+            For Each oUpsellItem In oUpsellItems
+                If MessageBox.Show("Include Related Item Now?" & vbNewLine & vbNewLine & "(" & oUpsellItem.Item1 & ") " & oUpsellItem.Item2 & " - " &
+                                   mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(oUpsellItem.Item4, strCustCurrencyCode),
+                                   Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Continue For
+
+                ValidateGridAddNewIfNeeded(False, False, False, False)
+                Dim l As Integer = flxSales.Rows.Count - 1
+                flxSales.Item(l, COL_PARTNO) = oUpsellItem.Item1
+                flxSales.Item(l, COL_STORAGE_BIN) = FetchInvLocation(oUpsellItem.Item1, False, "", False)
+                flxSales.Item(l, COL_DESC) = oUpsellItem.Item2
+                flxSales.Item(l, COL_QTY) = oUpsellItem.Item3
+                flxSales.Item(l, COL_TAX_CODE) = strTaxCode
+                ValidateGridAddNewIfNeeded(False, False, False, False)
+                FlxAfterEdit(COL_PARTNO, l)
+                flxSales.Item(l, COL_QTY) = oUpsellItem.Item3
+                FlxAfterEdit(COL_QTY, l)
+            Next
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            blnUpsellItemLoad = False
+            Try
+                If blnCheckUpsellExistOnly AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Sub
 End Class
 End Namespace
