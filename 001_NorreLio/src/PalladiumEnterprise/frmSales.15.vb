@@ -154,7 +154,7 @@ Partial Public Class frmSales
             '*****************************************
             'REL-1.05  Logic for Default LC Customer  
             '*****************************************
-            frmBuyoutCost.SetBuyoutItems(frmBuyoutCost.PrepareTargetDT(DirectCast(flxSales, C1.Win.C1FlexGrid.IC1FlexGridAny), False), strCustomerPricelist)
+            frmBuyoutCost.SetBuyoutItems(frmBuyoutCost.PrepareTargetDT(flxSales, False), strCustomerPricelist)
 
 
             If frmBuyoutCost.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then

@@ -381,7 +381,7 @@ Partial Public Class frmSales
                 For Each r As dsInvoice.tblCompanyRow In rpt.tblCompany
                     If Not IsDBNull(r("imgLogo")) Then
                         Dim bmp As New Bitmap(New IO.MemoryStream(CType(r("imgLogo"), Byte())))
-                        r("imgLogo") = ImageHelper.ConvertImage(bmp, 120, 120, 100)
+                        r("imgLogo") = ImageHelper.ConvertImage(bmp, 120, 120, 100, "")
                     End If
                 Next
             Catch ex As Exception
@@ -396,7 +396,7 @@ Partial Public Class frmSales
                 'convert inv image
                 If dr.Item("bitShowImage") = True And Not IsDBNull(dr("imgImage")) Then
                     Dim bmp As New Bitmap(New IO.MemoryStream(CType(dr("imgImage"), Byte())))
-                    dr("imgImage") = ImageHelper.ConvertImage(bmp, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100)
+                    dr("imgImage") = ImageHelper.ConvertImage(bmp, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
                 End If
                 ' strExtendedDesc is an alias of strPartExtendedDesc, so both start with the same
                 ' HTML and both are converted. The RichEditControl parses the HTML and Text
