@@ -184,7 +184,7 @@ Partial Public Class frmSales
                                     SerialDetails.Item(i1 - 1).Location = ""
                                     ' Placeholder entries get quantity 0 for the do-not-assign
                                     ' type and 1 for every other type.
-                                    If SerialLotType = Global.NorreLio.Palladium.Common.Settings.mEnums.PL_SerialLotType.PL_DoNotAssignQuantities Then
+                                    If SerialLotType = Global.NorreLio.Palladium.Common.Settings.mEntEnums.PL_SerialLotType.PL_DoNotAssignQuantities Then
                                         SerialDetails.Item(i1 - 1).Quantity = 0
                                     Else
                                         SerialDetails.Item(i1 - 1).Quantity = 1

@@ -674,7 +674,7 @@ Partial Public Class frmSales
             ' another user to authorise it, while an admin only gets a Yes/No. With Enabled, every
             ' user gets the Yes/No. Any other setting skips the day check.
             If (ConfirmDeliveryDateOnSaleDocumentRequired = PL_ARConfirmDeliveryDateOnSale.Disabled) Then
-                If (Not mSystemVariables.PL_oCurrentUser.IsAdmin()) Then
+                If (Not mSystemVariables.PL_oCurrentUser.IsAdmin) Then
                     If Not listAllowDeliveryDays.Contains(dtpReqDate.Value.DayOfWeek.ToString.ToLower) Then
                         btnRecord.Tag = ""
                         JSqlCommand.ClearSQLS()

@@ -48,6 +48,7 @@ Partial Public Class frmSales
     Private Const COL_UOM As Integer = SalesGridCols.UnitOfMeasureWeight
     Private Const COL_HAS_UPSELL_ITEMS As Integer = SalesGridCols.BitUpSellItemLaunched
     Private Const COL_COMP_MAT_COST_PRICE As Integer = SalesGridCols.bitAutobuild
+    Private Const intId As Integer = SalesGridCols.RowId
 
     Private Enum ColIndex
         PartNumber = SalesGridCols.Number
