@@ -1049,7 +1049,7 @@ Partial Public Class frmSales
         ' loading.
         If BlnTaxOBJ = True Then
             For x As Integer = 1 To flxSales.Rows.Count - 1
-                ReCalcuateTaxObject(x)
+                ReCalcuateTaxObject(x, 1, 11, 14, 13, 12)
             Next
         End If
     End Sub

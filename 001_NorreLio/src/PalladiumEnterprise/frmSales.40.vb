@@ -1140,7 +1140,7 @@ Namespace NorreLio.PalladiumEnterprise
                     Catch ex As Exception
                         'redisplay energy
                         mSystemVariables.ErrorDialog.Show(ex, Me)
-                        ClearForm()
+                        ClearForm(True)
                         blnLoadingOrConverting = False
                         blnIsConvertingDoc = False
                         Exit Sub
@@ -1158,7 +1158,7 @@ Namespace NorreLio.PalladiumEnterprise
                         ' Cancel calls ClearForm and ends the conversion, including any orders
                         ' already reconciled earlier in the loop.
                         If MessageBox.Show("This sales order (" & strExistingSOSQNumber & ") has pick tickets associated with it that have not been picked yet. If you continue, the picking tickets associated with this order will not be completed properly. Any picking ticket that has not been picked will not be considered when the comparison is done." & ControlChars.NewLine & ControlChars.NewLine & PL_MessageDisplay, Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.Cancel Then
-                            ClearForm()
+                            ClearForm(True)
                             blnLoadingOrConverting = False
                             blnIsConvertingDoc = False
                             Exit Sub
