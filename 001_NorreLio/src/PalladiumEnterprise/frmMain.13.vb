@@ -466,5 +466,19 @@ Partial Public Class frmMain
 
 #End Region
 
+    ''' <summary>
+    ''' True when a cell number starts with a dialling prefix the SMS gateway accepts: the company's
+    ''' SMS or country telephone code, or a local leading 0.
+    ''' </summary>
+    Public Function IsCellPhonePrefix(ByVal strCellNumber As String) As Boolean
+        Dim strDigits As String = mSysFunctions.StripCharsFromNumber(strCellNumber)
+        If strDigits = "" Then Return False
+        For Each strCode As String In New String() {PL_SMSTelCode, PL_CountryTelCode}
+            Dim strPrefix As String = mSysFunctions.StripCharsFromNumber(strCode)
+            If strPrefix <> "" AndAlso strDigits.StartsWith(strPrefix) Then Return True
+        Next
+        Return strDigits.StartsWith("0")
+    End Function
+
 End Class
 End Namespace

@@ -38,6 +38,8 @@ namespace C1.Win.C1FlexGrid
         public Type DataType { get => (this as Column)?.DataType; set { if (this is Column c) c.DataType = value; } }
         public string Format { get => (this as Column)?.Format; set { if (this is Column c) c.Format = value; } }
         public IDictionary DataMap { get => (this as Column)?.DataMap; set { if (this is Column c) c.DataMap = value; } }
+        public string ComboList { get => (this as Column)?.ComboList; set { if (this is Column c) c.ComboList = value; } }
+        public string EditMask { get => (this as Column)?.EditMask; set { if (this is Column c) c.EditMask = value; } }
         public TextAlignEnum TextAlign { get => (this as Column)?.TextAlign ?? TextAlignEnum.GeneralCenter; set { if (this is Column c) c.TextAlign = value; } }
         public TextAlignEnum TextAlignFixed { get => (this as Column)?.TextAlignFixed ?? TextAlignEnum.GeneralCenter; set { if (this is Column c) c.TextAlignFixed = value; } }
 
@@ -179,8 +181,8 @@ namespace C1.Win.C1FlexGrid
 
         public Type DataType { get => _dataType; set { _dataType = value; Grid?.Invalidate(); } }
         public string Format { get => _format; set { _format = value; Grid?.Invalidate(); } }
-        public string EditMask { get; set; }
-        public string ComboList { get => _comboList; set => _comboList = value; }
+        public new string EditMask { get; set; }
+        public new string ComboList { get => _comboList; set => _comboList = value; }
         public IDictionary DataMap { get => _dataMap; set { _dataMap = value; Grid?.Invalidate(); } }
         public bool AllowSorting { get; set; } = true;
         public bool AllowFiltering { get; set; } = true;
