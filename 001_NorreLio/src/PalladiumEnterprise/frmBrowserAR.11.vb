@@ -41,7 +41,7 @@ Partial Public Class frmBrowserAR
     Private Sub btnCRM_Click(sender As Object, e As EventArgs) Handles btnCRM.Click
         Try
             ' Passes the count cached by the last lookup, which may be stale if the lookup failed.
-            Dim crmDashboard As New Palladium.Views.CRM.CRMDashboard(crmWinDBCallViewModel.GetCRMActivtiyViewModelForDashboard(txtCustNumber.Text, _cRMCount))
+            Dim crmDashboard As New Global.Palladium.Views.CRM.CRMDashboard(crmWinDBCallViewModel.GetCRMActivtiyViewModelForDashboard(txtCustNumber.Text, _cRMCount))
             crmDashboard.ShowDialog()
             ' Re-reads the count after the dashboard closes so the button caption reflects
             ' activities changed there.

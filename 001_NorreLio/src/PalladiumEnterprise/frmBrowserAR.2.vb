@@ -116,7 +116,7 @@ Partial Public Class frmBrowserAR
 
             ''Resize adjustment for windows text setting at 125
             Dim intDPIX, intDPIY As Integer
-            Using objGraphics As Graphics = Me.CreateGraphics()
+            Using objGraphics As System.Drawing.Graphics = Me.CreateGraphics()
                 intDPIX = objGraphics.DpiX
                 intDPIY = objGraphics.DpiY
 

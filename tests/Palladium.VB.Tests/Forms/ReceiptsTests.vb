@@ -32,6 +32,8 @@ Namespace Forms
                         "VALUES (1, 'Blue Bay Traders', '2026-06-01', '2026-06-01', 'Administrator', 'INV-000000001', 'Order 77', '', 1, 115, 0, 'ZAR', 0, 1, 0, 0, 0, '2026-06-01', '2026-07-01')")
             batches.Add("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 115, 1, 0, 0, 0, 115)")
             batches.Add("UPDATE tblCustomers SET decBalDue = 115 WHERE strCustName = 'Blue Bay Traders'")
+            ' The ageing periods the receivables browser reads from the company options.
+            batches.Add("UPDATE tblCoOpts SET intRecPeriod1 = 30, intRecPeriod2 = 60, intRecPeriod3 = 90")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
@@ -117,6 +119,37 @@ Namespace Forms
             Assert.Equal({"1000|100.00|0.00", "1100|0.00|100.00"}, Rows(strCompany, "SELECT E.intGLNumber, E.decDebits, E.decCredits FROM tblJournal J INNER JOIN tblJournalEnt E ON E.lngJourID = J.lngJourID WHERE J.strSource = 'RC-000000001' ORDER BY E.intGLNumber"))
             Assert.Equal({"1000|100.00", "1100|-100.00"}, Rows(strCompany, "SELECT intGLNumber, decBalance FROM tblAccounts WHERE intGLNumber IN ('1000', '1100') ORDER BY intGLNumber"))
             Assert.Equal({"1"}, Rows(strCompany, "SELECT lngRCNumber FROM tblLastIDs"))
+        End Sub
+
+        <Fact>
+        Public Sub EnquiriesShowTheCustomersCardAndOpenInvoice()
+            Dim strCompany As String = CreateSample()
+            mSystemVariables.PL_oCurrentUser.ARBrowser = True
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Dim frm As frmReceipts = OpenReceipts("Blue Bay Traders")
+                Try
+                    ' The receipt's Account Enquiries button opens the receivables browser on its customer.
+                    DialogPlay.Play(Sub() frm.cmdEnquiries.PerformClick(), Function(dlg) False)
+                    Using browser As frmBrowserAR = Application.OpenForms.OfType(Of frmBrowserAR)().Single()
+                        Dim card As New Dictionary(Of String, String)
+                        For r As Integer = 1 To browser.fgCustomerInfo.Rows.Count - 1
+                            card(CStr(browser.fgCustomerInfo(r, 0))) = CStr(browser.fgCustomerInfo(r, 1))
+                        Next
+                        Assert.Equal("Blue Bay Traders", card("Name"))
+                        Assert.Equal("115.00", card("Balance"))
+                        DialogPlay.Play(Sub() browser.tcCustomerBrowser.SelectedTab = browser.tpAccountAge, Function(dlg) False)
+                        Dim invoices As New List(Of String)
+                        For r As Integer = 1 To browser.fgAgeAnalisis.Rows.Count - 1
+                            invoices.Add(CStr(browser.fgAgeAnalisis(r, "Invoice")) & "|" & CDec(browser.fgAgeAnalisis(r, "Total")).ToString("0.00"))
+                        Next
+                        Assert.Contains("INV-000000001|115.00", invoices)
+                    End Using
+                Finally
+                    frm.Dispose()
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
         End Sub
 
         <Fact>
