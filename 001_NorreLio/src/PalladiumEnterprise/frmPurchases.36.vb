@@ -126,14 +126,6 @@ Partial Friend Class frmPurchases
 
 End Class
 
-Public Class frmItemWeightList
-    Public partNumber As String
-    Public partDescription As String
-    Public Weight As Decimal
-    Public Volumetric As Decimal
-    Public Unit As String
-End Class
-
 Public Class ClPurchasePrice
     Friend PriceList As String
     Friend SellingPrice As Decimal
@@ -143,6 +135,13 @@ Public Class ClPurchasePrice
     Friend PartNumber As String
     Friend uidPriceBasedID As String
     Friend PricelistTypeId As Integer
+
+    ''' <summary>The price base (uidPriceBasedID) as the pricelist updates compare it.</summary>
+    Friend ReadOnly Property PriceBaseId As Guid
+        Get
+            Return New Guid(uidPriceBasedID)
+        End Get
+    End Property
     Friend blnRowValueChanged As Boolean
 
 End Class
