@@ -11,6 +11,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' </summary>
 Public Class FlexGroupControl
     Inherits UserControl
+    Implements System.ComponentModel.ISupportInitialize
 
     Public Event AfterDataRefresh(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
     Public Shadows Event MouseClick As MouseEventHandler
@@ -31,6 +32,13 @@ Public Class FlexGroupControl
         Controls.Add(_grid)
         Controls.Add(_bar)
         ShowBar()
+    End Sub
+
+    ' The designers bracket this control's settings with BeginInit/EndInit as they do a grid's.
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+    End Sub
+
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
     End Sub
 
     Public ReadOnly Property Grid As C1FlexGrid
