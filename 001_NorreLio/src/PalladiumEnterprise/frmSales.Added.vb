@@ -7,6 +7,98 @@ Partial Public Class frmSales
     ' Written after the same members of the sales quote form (frmSalesQuote), which this form's
     ' pieces call the same way.
 
+    ''' <summary>
+    ''' The form's setup: the company's sales options from tblCoOpts (as the sales invoice view reads
+    ''' them), the sales tender types in the payment combo (as the contract billing invoices fill
+    ''' theirs) and the sales tax codes of a new document.
+    ''' </summary>
+    Private Sub LoadTheForm()
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+
+            Dim sSQL As String = "SELECT strAutoINV, strAutoSO, strAutoQU, intReqRec, butAutoSMSQu, strAutoSMSQu, bitAutoSMSSO, strAutoSMSSO, bitAutoSMSInv, strAutoSMSInv, bitInvRec,"
+            sSQL += " intRefChk, intRefReq, bitPCSales, bitInvSessOnly, intProcessDocs, bitCreditRequestActive, intCNReasonReq, intSalesPersonReq, intRDepartmentReq, bitARSplitPmtOnCOD,"
+            sSQL += " bitBlockOrigInvReprint, bitARAutoPrintInv, bitARClearDocs, bitARAllowProcessTotal, bitProjSales, intBlockOnOverdueINV, bitPCAllocPerc, bitARIncludeOpenOrdersInCreditLimit, bitARSalesPersonLevel,"
+            sSQL += " intGPCalcInvLevel, intGPCalcLPP, intOverCreditLimit, intBlockOnOverdueORD, bitBlockOnOverdueORDConvert, bitOverCreditLimitConvert, decCreditBlockSILimit, decCreditBlockSOLimit,"
+            sSQL += " bitWHAutoAssignPT, bitAutoInvokeDA, blnARRequestVAT, decARMinValueForVAT, intSOUnavailable, bitActivateProcessingDocument, intBlockOverCreditLimitINV, decBlockOverCreditLimitINV, decBlockOverCreditLimitSO,"
+            sSQL += " bitARDefSP, bitARReceiptsOnSalesOrder"
+            sSQL += " FROM tblCoOpts"
+            Using drCS As SqlDataReader = New SqlCommand(sSQL, cn).ExecuteReader
+                While drCS.Read
+                    strAutoInv = drCS(0)
+                    strAutoSO = drCS(1)
+                    strAutoQu = drCS(2)
+                    intReqDays = drCS(3)
+                    blnAutoSMSQuote = drCS(4)
+                    strAutoSMSQuote = drCS(5)
+                    blnAutoSMSSO = drCS(6)
+                    strAutoSMSSO = drCS(7)
+                    blnAutoSMSInv = drCS(8)
+                    strAutoSMSInv = drCS(9)
+                    blnReceiptsEnabled = drCS(10)
+                    ReferenceCheckEnforced = drCS(11)
+                    ReferenceNumberRequired = drCS(12)
+                    blnAutoCenters = drCS(13)
+                    blnLockToSessionDate = drCS(14)
+                    ReferenceProcessDocsSales = drCS(15)
+                    blnCreditRequestActive = drCS(16)
+                    ReferenceCNReasonRequired = drCS(17)
+                    SalesPersonRequired = drCS(18)
+                    DepartmentRequired = drCS(19)
+                    blnAutoInvokeSplitPmt = drCS(20)
+                    blnBlockOrigInvReprint = drCS(21)
+                    blnAutoPrintInv = drCS(22)
+                    blnARClearDocs = drCS(23)
+                    blnARAllowProcessTotal = drCS(24)
+                    blnAutoProjects = drCS(25)
+                    intBlockOnOverdueINV = drCS(26)
+                    blnCenterAllocPerc = drCS(27)
+                    blnIncludeOpenOrdersInCL = drCS(28)
+                    blnSPLineLevel = drCS(29)
+                    GPCalcInvLevel = drCS(30)
+                    GPCalcLPP = drCS(31)
+                    OverCreditLimit = drCS(32)
+                    BlockOnOverdueORD = drCS(33)
+                    blnBlockOnOverdueORDConvert = drCS(34)
+                    blnOverCreditLimitConvert = drCS(35)
+                    decCreditBlockSILimit = drCS(36)
+                    decCreditBlockSOLimit = drCS(37)
+                    blnWHAutoAssignPT = drCS(38)
+                    blnAutoInvokeDA = drCS(39)
+                    blnRequestVAT = Convert.ToBoolean(drCS(40))
+                    decMinValueForVAT = Convert.ToDecimal(drCS(41))
+                    SOUnavailableOnHand = drCS(42)
+                    blnActivateProcessingDoc = drCS(43)
+                    intBlockOverCreditLimitINV = drCS(44)
+                    decBlockOverCreditLimitINV = drCS(45)
+                    decBlockOverCreditLimitSO = drCS(46)
+                    blnARDefSP = drCS(47)
+                    blnAllowReceiptOnSalesOrder = CBool(drCS(48))
+                End While
+                drCS.Close()
+            End Using
+
+            ' The sales tenders; the account tender is the one the split payment and on-account
+            ' defaults pick.
+            Dim strTempTender As String = cboPayment.Text
+            cboPayment.Items.Clear()
+            Dim cmdTender As New SqlCommand("SELECT strName, bitAccount FROM tblTenderTypes WHERE bitInActive = 0 AND bitSalesInvoice = 1 ORDER BY intDisplayOrder, strName", cn)
+            Using rdrTender As SqlDataReader = cmdTender.ExecuteReader
+                While rdrTender.Read
+                    cboPayment.Items.Add(CType(rdrTender(0), String))
+                    If CBool(rdrTender(1)) Then strOnAccount = CType(rdrTender(0), String)
+                End While
+                rdrTender.Close()
+            End Using
+            If cboPayment.Items.Count > 0 Then cboPayment.SelectedIndex = 0
+            If strTempTender.Length > 0 Then cboPayment.SelectedItem = strTempTender
+
+            oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
+
     Private Sub LockDownAfterRecord()
 
         ' Setting this flag means a later ClearForm skips the discard prompt.
