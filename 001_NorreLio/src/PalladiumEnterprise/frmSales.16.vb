@@ -462,7 +462,7 @@ Partial Public Class frmSales
             If PL_BinAllow = False Then
                 e.Cancel = True
                 Exit Sub
-            ElseIf CInt(flxSales(e.Row, SalesColumnNo.Prod_Job_Service)) <> ProductType.Stock_Item Then
+            ElseIf CInt(flxSales(e.Row, SalesColumnNo.Prod_Job_Service)) <> mEnums.PL_InvItemType.Stock Then
                 e.Cancel = True
                 Exit Sub
             ElseIf Len(CStr(flxSales(e.Row, 0))) > 0 Then

@@ -107,7 +107,7 @@ Partial Public Class frmSales
 
             'save the authorized user and the change made
 299:        oAuthTrack = New clAuthTrack()
-            oAuthTrack.DocType = DocumentType.Sales
+            oAuthTrack.DocType = mEntEnums.AuthType.Sales
             ' Invoices and credit notes record the invoice-adjust flag; other types use the
             ' general one.
             If TransactionType = SalesType.Invoice Or TransactionType = SalesType.CreditNote Then
@@ -117,7 +117,7 @@ Partial Public Class frmSales
             End If
             oAuthTrack.AuthUserName = strUsername
             oAuthTrack.UserName = PL_oCurrentUser.UserName
-            oAuthTrack.ChangeType = ARChangeType.SalesPersonChange
+            oAuthTrack.ChangeType = mEntEnums.ChangeType.SalesPerson
 
             If Len(frmAuth.cboAuthReason.Text) > 0 Then
                 oAuthTrack.ReasonCode = frmAuth.cboAuthReason.Text
@@ -251,7 +251,7 @@ Partial Public Class frmSales
             Using mydata As SqlClient.SqlDataReader = cmdFind.ExecuteReader()
                 mydata.Read()
                 ' Only the first row for the term is read.
-                If CInt(mydata.Item(0)) = TermType.Installment_Sale Then
+                If CInt(mydata.Item(0)) = mEntEnums.PL_TermType.PL_TermType_IS Then
                     blnISTerm = True
                     lblRequiredDate.Text = "Required 1/" & CStr(mydata.Item(1)) & ":"
                     intISPeriod = mydata.Item(1)

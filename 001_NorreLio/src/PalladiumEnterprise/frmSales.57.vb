@@ -23,7 +23,7 @@ Partial Public Class frmSales
     ''' </summary>
     Private Sub SendNotificatioToPOApprover(dt As DataTable, Optional blnIsRequiredToGeneratePDF As Boolean = False)
         Dim objClCancelOrders As New ClPOApprovers
-        Dim dtCNNotifications As DataTable = objClCancelOrders.GetNotificationMessages(RefNoteDocType.Sales, FormDisplayOption.Popup)
+        Dim dtCNNotifications As DataTable = objClCancelOrders.GetNotificationMessages(ClPOApprovers.ApproverType.CreditRequest, ClPOApprovers.ApproverNotificationType.Request_Message)
         For intRow_Index = 0 To dt.Rows.Count - 1
             ' Only rows whose status text equals Pending are notified. Any other status is passed
             ' over without a message.

@@ -125,11 +125,11 @@ Partial Public Class frmSales
                     Dim clAuth1 As clAuthTrack
                     'Save the authorization 
                     clAuth1 = New clAuthTrack
-                    clAuth1.DocType = DocType.Sales
+                    clAuth1.DocType = mEntEnums.AuthType.Sales
                     clAuth1.Adjust = True
                     clAuth1.AuthUserName = oAuthorization.lvwUsers.SelectedItems(0).Text
                     clAuth1.UserName = PL_oCurrentUser.UserName
-                    clAuth1.ChangeType = Enums.ChangeType.Other
+                    clAuth1.ChangeType = mEntEnums.ChangeType.Other
                     If Len(oAuthorization.cboAuthReason.Text) > 0 Then clAuth1.ReasonCode = oAuthorization.cboAuthReason.Text
                     oAuthorizeTracking.Add(clAuth1)
 
@@ -496,7 +496,7 @@ Partial Public Class frmSales
 
                             ' Service items carry no bins, so they are not loaded into the bin
                             ' lists.
-                            If CType(flxSales(Z, 15), Integer) <> Enums.ItemType.Service Then
+                            If CType(flxSales(Z, 15), Integer) <> mEnums.PL_InvItemType.Service Then
                                 getAllBinItems(CType(flxSales(Z, 1), String), CType(flxSales(Z, 3), String), Z, CType(flxSales(Z, 15), Integer), txtDocNumber.Text)
                             End If
 

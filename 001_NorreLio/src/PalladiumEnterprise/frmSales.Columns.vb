@@ -50,6 +50,24 @@ Partial Public Class frmSales
     Private Const COL_COMP_MAT_COST_PRICE As Integer = SalesGridCols.bitAutobuild
     Private Const intId As Integer = SalesGridCols.RowId
 
+    ' The item types (column 15, the line's intType) the DA conversion reads: buyout lines carry
+    ' their buyout cost, type 5 lines keep no bins (the form's other bin calls skip type 5).
+    Private Enum eposInventory
+        CustomItem = 5
+        ProjectItem = mEnums.PL_InvItemType.Buyout
+    End Enum
+
+    ' tblCoOpts.intSalesAccrualProcess: 0 moves the stock on the delivery advice (its quantities
+    ' and serials are what the invoice converts), as the delivery advice form reads it.
+    Private Enum DEImportExport
+        DA_Accrual_STOCKQTY = 0
+    End Enum
+
+    ' The stock items (column 15's item type), the ones kept in bins.
+    Private Enum Trackings
+        YES = mEnums.PL_InvItemType.Stock
+    End Enum
+
     Private Enum ColIndex
         PartNumber = SalesGridCols.Number
         PartDesc = SalesGridCols.Description
