@@ -257,7 +257,7 @@ Partial Friend Class frmPurchases
     ' Variable to hold the class object.
     ' REV:18-APRIL-2018
     ' ----------------------------------------------------------------------------------------
-    Public checkifUsingApprovals As ClPOApprovers
+    Public checkifUsingApprovals As New ClPOApprovers
 
     Public GetLimitsPO As ClPOApprovers
 
@@ -271,7 +271,7 @@ Partial Friend Class frmPurchases
     ''' Each entry is a live form object. A form that is closed and disposed stays referenced here
     ''' until it is removed from the list.
     ''' </summary>
-    Private lstPartNumbers As List(Of frmItemWeightList) 'REV:4-APR-2018 Object to hold a list of different instances of the item weight form.
+    Private lstPartNumbers As New List(Of frmItemWeightList) 'REV:4-APR-2018 Object to hold a list of different instances of the item weight form.
     Private blnActivateProcessingDoc As Boolean     ' REV:30-AUG-2018 - Flag that becomes set after a PO has been converted to processing from AO.
     Private blnDropShipments As Boolean             'REV:9-NOV-2018
     Private blnVendorChanged As Boolean             'REV: 14-OCT-2019
