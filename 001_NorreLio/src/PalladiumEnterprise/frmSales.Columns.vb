@@ -48,6 +48,7 @@ Partial Public Class frmSales
     Private Const COL_UOM As Integer = SalesGridCols.UnitOfMeasureWeight
     Private Const COL_HAS_UPSELL_ITEMS As Integer = SalesGridCols.BitUpSellItemLaunched
     Private Const COL_COMP_MAT_COST_PRICE As Integer = SalesGridCols.bitAutobuild
+    Private Const intId As Integer = SalesGridCols.RowId
 
     Private Enum ColIndex
         PartNumber = SalesGridCols.Number
@@ -137,6 +138,37 @@ Partial Public Class frmSales
         decAutoBuildMALocDef = 6
         decAutoBuildMALocation = 7
         decAutoBuildMAMain = 8
+    End Enum
+    ' Col: the names of the backorder check (frmSales.24) and the totals for conversion (frmSales.26).
+    Private Enum Col
+        Item = SalesGridCols.Col0
+        ItemID = SalesGridCols.Number
+        strPartNumber = SalesGridCols.Number
+        strPartDescription = SalesGridCols.Description
+        Quantity = SalesGridCols.Qty
+        dblQuantity = SalesGridCols.Qty
+        dblUnitPrice = SalesGridCols.Price
+        strTaxCode = SalesGridCols.TaxCode
+        dblLineTotal = SalesGridCols.Amount
+        intTaxLine = SalesGridCols.TaxOject
+        AllowPartialBackorder = SalesGridCols.CancelItemOrder
+        AllowBackOrder = SalesGridCols.BitSOToSI
+        dblItemWeight = SalesGridCols.ItemWeight
+        dblItemVolumetric = SalesGridCols.VolumetricWeight
+        DeliveryCostLine = SalesGridCols.DelCost
+        intBillingMethod = SalesGridCols.BillingMethod
+        OldQuantity = SalesGridCols.OldQty
+    End Enum
+    ' PL_SalesLines: the names the bin quantities of a line read (frmSales.30).
+    Private Enum PL_SalesLines
+        PartNumber = SalesGridCols.Number
+        Location = SalesGridCols.Location
+    End Enum
+
+    ' SalesFieldIndex: the columns shown or hidden with the document type (frmSales.13).
+    Private Enum SalesFieldIndex
+        NettDisc = SalesGridCols.DiscountInvisible
+        SerialNo = SalesGridCols.SerialLot
     End Enum
 End Class
 End Namespace
