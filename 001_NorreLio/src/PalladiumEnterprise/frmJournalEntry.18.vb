@@ -328,7 +328,7 @@ Partial Public Class frmJournalEntry
                     NotifyOrder = CType(GetNotificationOrderCommand.ExecuteScalar, Integer)
                     ' Under Consecutive notification order, the next approver is notified now.
                     ' Other orders skip this step.
-                    If NotifyOrder = ClPOApprovers.PQAprovalNotificationOrder.Consecutive Then
+                    If NotifyOrder = ClPOApprovers.PQApproverNotificationOrder.Notify_Approvers_Consecutively Then
                         SendConsecutiveNotificationToApprover(strCurrentDocNumber, CurrentUserGroupId)
                     End If
                     Dim dtUserReceiveNotification As DataTable

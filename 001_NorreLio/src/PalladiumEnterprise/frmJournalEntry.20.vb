@@ -179,7 +179,7 @@ Partial Public Class frmJournalEntry
         Try
             btnReceipts.Enabled = True
             Dim paymentTaskResult = Await New CommonAccessDB().GetPaymentDocuments(docnumber)
-            Dim allocatedDocuments = New List(Of Palladium.Entities.CommonEntity.DocumentViewEntity)(paymentTaskResult)
+            Dim allocatedDocuments = New List(Of Global.Palladium.Entities.CommonEntity.DocumentViewEntity)(paymentTaskResult)
             ' The caption changes only when there is at least one document. Otherwise the button
             ' keeps its earlier text.
             If allocatedDocuments IsNot Nothing AndAlso allocatedDocuments.Count > 0 Then

@@ -38,7 +38,7 @@ Partial Public Class frmJournalEntry
                     btnRecord.Tag = "Record"
                     Me.Cursor = Cursors.WaitCursor
 
-                    If Not PL_IsGeneralLedgerJournalApprovalsActivated OrElse lngJournalID <> 0 Then
+                    If Not SystemVariables.PL_IsGeneralLedgerJournalApprovalsActivated OrElse lngJournalID <> 0 Then
 
                         FileRecord()
 
@@ -67,7 +67,7 @@ Partial Public Class frmJournalEntry
             Try
                 ' This is tested again after the record step, so the preview follows whatever
                 ' state that step left.
-                If Not PL_IsGeneralLedgerJournalApprovalsActivated OrElse lngJournalID <> 0 Then
+                If Not SystemVariables.PL_IsGeneralLedgerJournalApprovalsActivated OrElse lngJournalID <> 0 Then
 
                     Dim frmSource As New clFormJEReport(lngJournalID, dtpDate.Value, Me, txtDocNumber.Text, True, True)
                 Else

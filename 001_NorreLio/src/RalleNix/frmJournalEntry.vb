@@ -305,7 +305,7 @@ Partial Public Class frmJournalEntry
     ''' </summary>
     Private Sub SendNotificationForResponse(ByVal dt As DataTable, ByVal strDocStatus As String)
         Dim Approver As New ClPOApprovers
-        Dim dtMsg As DataTable = Approver.GetNotificationMessages(3, ClPOApprovers.POApproverNotification.Response)
+        Dim dtMsg As DataTable = Approver.GetNotificationMessages(3, ClPOApprovers.ApproverNotificationType.Response_Message)
         ' Unless exactly one template row comes back, both templates are empty and no message is
         ' sent.
         Dim strMsgSMS As String = If(Not IsNothing(dtMsg) AndAlso dtMsg.Rows.Count = 1, dtMsg.Rows(0).Item("NotificationSMS"), String.Empty)

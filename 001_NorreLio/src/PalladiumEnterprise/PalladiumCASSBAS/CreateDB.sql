@@ -5574,17 +5574,19 @@ CREATE TABLE [dbo].[tblJournalEntLY] (
 )
 GO
 
+-- In the order frmJournalEntry's LoadDocument reads it
 CREATE TABLE [dbo].[tblJournalEntryDoc] (
     [strJEDocID] nvarchar(100) NULL,
+    [lngJourID] bigint NULL,
+    [dteSystemDate] datetime NULL,
     [dteJournalDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strComment] nvarchar(max) NULL,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [lngJourID] bigint NULL,
-    [strComment] nvarchar(max) NULL,
     [bitIstobeReversed] bit NULL DEFAULT 0,
     [dteReverseDate] datetime NULL,
-    [dteSystemDate] datetime NULL,
-    [strUserName] nvarchar(255) NULL
+    [bitReversed] bit NULL DEFAULT 0
 )
 GO
 
@@ -5606,11 +5608,34 @@ CREATE TABLE [dbo].[tblJournalEntryDocApprovalPending] (
 )
 GO
 
+-- In the order frmJournalEntry's LoadApprovalDoc reads it (tblJournalEntryDocREDT's)
 CREATE TABLE [dbo].[tblJournalEntryDocApprovalPendingDT] (
     [strJEno] nvarchar(100) NULL,
-    [intLineNo] int NULL,
+    [intModule] int NULL,
+    [strCuVeGeID] nvarchar(100) NULL,
+    [intGeDept] int NULL,
+    [strCuVeGeDesc] nvarchar(255) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
-    [decDebits] decimal(19,4) NULL DEFAULT 0
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intTaxType] int NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strFormula] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitForeignAcct] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [bitVerified] bit NULL DEFAULT 0,
+    [intLineNo] int NULL
 )
 GO
 
@@ -5684,19 +5709,39 @@ CREATE TABLE [dbo].[tblJournalEntryDocCBRE] (
 )
 GO
 
+-- In the order frmJournalEntry's LoadDocument reads it
 CREATE TABLE [dbo].[tblJournalEntryDocDT] (
-    [intModule] int NULL,
-    [intGLNumber] nvarchar(50) NULL,
-    [strCuVeGeID] nvarchar(100) NULL,
-    [strDesc] nvarchar(255) NULL,
-    [strCuVeGeDesc] nvarchar(255) NULL,
-    [decDebits] decimal(19,4) NULL DEFAULT 0,
     [strJEDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
+    [intModule] int NULL,
+    [strCuVeGeID] nvarchar(100) NULL,
+    [intGeDept] int NULL,
+    [strCuVeGeDesc] nvarchar(255) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [strApply] nvarchar(100) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intTaxType] int NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strLineReference] nvarchar(100) NULL
+    [bitForeignAcct] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotIncF] decimal(19,4) NULL DEFAULT 0,
+    [strStage] nvarchar(100) NULL,
+    [strFormula] nvarchar(100) NULL,
+    [bitVerified] bit NULL DEFAULT 0
 )
 GO
 

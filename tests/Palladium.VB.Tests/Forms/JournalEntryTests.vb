@@ -1,0 +1,78 @@
+' 001's journal entries (frmJournalEntry, the General Ledger panel's Journal Entries item): a
+' balanced entry recorded as one journal through clGLEntry.uCommit, an unbalanced one refused,
+' against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class JournalEntryTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        Private Shared Sub Edit(ByVal frm As frmJournalEntry, ByVal row As Integer, ByVal col As Integer, ByVal value As Object)
+            frm.flxEntries(row, col) = value
+            frm.GetType().GetMethod("flxEntries_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.flxEntries, New C1.Win.C1FlexGrid.RowColEventArgs(row, col)})
+        End Sub
+
+        <Fact>
+        Public Sub BalancedEntryIsPostedAndAnUnbalancedOneRefused()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim lstErrors As New List(Of String)
+            Dim playErrors As Func(Of Form, Boolean) =
+                Function(dlg)
+                    Dim err As frmErrorDialog = TryCast(dlg, frmErrorDialog)
+                    If err Is Nothing Then Return False
+                    lstErrors.Add(err.lblErrorMessage.Text)
+                    err.DialogResult = DialogResult.OK
+                    Return True
+                End Function
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub() OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Journal Entries").Tag)), playErrors)
+                Using frm As frmJournalEntry = Application.OpenForms.OfType(Of frmJournalEntry)().Single()
+                    Assert.Empty(lstErrors)
+                    Edit(frm, 1, 2, "1000")
+                    Assert.Equal("Bank Account", CStr(frm.flxEntries(1, 3)))
+                    Edit(frm, 1, 8, 250D)
+                    Edit(frm, 2, 2, "4000")
+                    Edit(frm, 2, 9, 200D)
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(), playErrors) ' 250 debited, 200 credited
+                    Assert.Single(lstErrors)
+                    Assert.True(frm.btnRecord.Enabled)
+
+                    Edit(frm, 2, 9, 250D)
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(), playErrors)
+                    Assert.Single(lstErrors)
+                    Assert.False(frm.btnRecord.Enabled) ' locked after recording
+                    Assert.Equal("JE-000000001", frm.txtDocNumber.Text)
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT (SELECT COUNT(*) FROM tblJournal), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1000'), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '4000'), (SELECT COUNT(*) FROM tblJournalEntryDocDT D INNER JOIN tblJournalEntryDoc H ON H.strJEDocID = D.strJEDocID INNER JOIN tblJournal J ON J.lngJourID = H.lngJourID)", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    dr.Read()
+                    Assert.Equal("1|250.00|250.00|2", String.Format("{0}|{1:0.00}|{2:0.00}|{3}", dr(0), dr(1), dr(2), dr(3)))
+                End Using
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
