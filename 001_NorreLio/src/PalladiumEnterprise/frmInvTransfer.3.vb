@@ -107,7 +107,7 @@ Partial Public Class frmInvTransfer
 
                                 '*BIN FIX (SERIAL COMBO BOX POPULATION)*
 
-                                If cboToLoc.SelectedItem.ToLower.Equals(strManIxneliaLoc.ToLower) Then
+                                If cboToLoc.SelectedItem.ToLower.Equals(strManPromtekLoc.ToLower) Then
                                     If comboBox.FindStringExact(dr(8)) <> -1 Then
                                         comboBox.SelectedIndex = comboBox.FindStringExact(dr(8))
                                         flxTransfer.Item(Row, 6) = comboBox.SelectedItem

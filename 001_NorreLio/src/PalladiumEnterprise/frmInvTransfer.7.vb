@@ -69,12 +69,12 @@ Partial Public Class frmInvTransfer
                         listInvBinExt = dal.BinExt_Search(objBinExtSearch, String.Empty)
 
                         If listInvBinExt.Count > 0 Then
-                            Throw New Palladium.Common.Helpers.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
+                            Throw New Global.NorreLio.Palladium.Common.Settings.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
                         Else
-                            Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                            Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                         End If
                     Else
-                        Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                     End If
                 End If
 
@@ -108,12 +108,12 @@ Partial Public Class frmInvTransfer
                         listInvBinExt = dal.BinExt_Search(objBinExtSearch, String.Empty)
 
                         If listInvBinExt.Count > 0 Then
-                            Throw New Palladium.Common.Helpers.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
+                            Throw New Global.NorreLio.Palladium.Common.Settings.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
                         Else
-                            Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                            Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                         End If
                     Else
-                        Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                     End If
                 End If
 
@@ -146,12 +146,12 @@ Partial Public Class frmInvTransfer
                         listInvBinExt = dal.BinExt_Search(objBinExtSearch, String.Empty)
 
                         If listInvBinExt.Count > 0 Then
-                            Throw New Palladium.Common.Helpers.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
+                            Throw New Global.NorreLio.Palladium.Common.Settings.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
                         Else
-                            Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                            Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                         End If
                     Else
-                        Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                     End If
                 End If
 
@@ -184,12 +184,12 @@ Partial Public Class frmInvTransfer
                         listInvBinExt = dal.BinExt_Search(objBinExtSearch, String.Empty)
 
                         If listInvBinExt.Count > 0 Then
-                            Throw New Palladium.Common.Helpers.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
+                            Throw New Global.NorreLio.Palladium.Common.Settings.UserPrivilegeException("Bin Location Security Enforced: Bin Location - " & listInvBinExt(0).strBinCode)
                         Else
-                            Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                            Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                         End If
                     Else
-                        Throw New Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
+                        Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Bin Locations not setup for the Part Number: " & strPartNumber)
                     End If
                 End If
 
@@ -254,7 +254,7 @@ Partial Public Class frmInvTransfer
             lngBinId = CLng(IIf(String.IsNullOrEmpty(CStr(flxTransfer(row, 14))), 0, flxTransfer(row, 14)))
             intLineNo = CInt(IIf(String.IsNullOrEmpty(CStr(flxTransfer(row, 18))), 0, flxTransfer(row, 18)))
 
-            Dim listBinExtFullQty As List(Of Palladium.DAL.InvBinExt)
+            Dim listBinExtFullQty As List(Of Global.Palladium.DAL.InvBinExt)
             Dim intSameIndex As Integer = -1
             Dim blnShowPicker As Boolean = False
 

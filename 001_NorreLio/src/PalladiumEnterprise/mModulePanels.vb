@@ -23,6 +23,11 @@ Friend Module mModulePanels
                 Exit For
             End If
         Next
+        ' A form whose constructor takes only optional values opens with their defaults, as New does.
+        If args.Length = 0 AndAlso t.GetConstructor(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing) Is Nothing Then
+            Dim ctor As Reflection.ConstructorInfo = t.GetConstructors(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).FirstOrDefault(Function(c) c.GetParameters().All(Function(p) p.IsOptional))
+            If ctor IsNot Nothing Then args = ctor.GetParameters().Select(Function(p) p.DefaultValue).ToArray()
+        End If
         CType(Activator.CreateInstance(t, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, args, Nothing), Form).Show()
     End Sub
 End Module
