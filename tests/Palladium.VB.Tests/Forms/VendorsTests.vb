@@ -2,6 +2,7 @@
 ' sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
 Imports Xunit
@@ -55,6 +56,56 @@ Namespace Forms
                 Using dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
                     Assert.Equal("Hardware Wholesalers|False", dr(0) & "|" & dr(1))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub EditedVendorKeepsItsChangesAndItsItemPrices()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCoOpts SET intPayCodeConvention = 0",
+                "INSERT INTO tblVendorCat (strVendCategory, strDesc, bitInactive) VALUES ('TRADE', 'Trade suppliers', 0)",
+                "INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, bitCOD, bitDefCustomers, bitDefVendors) VALUES ('Net 30', 2, 30, 0, 0, 0, 1)",
+                "INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('WIDGET', 'TOOL01', 'TL-W1', 'Widget', 0, 12, 1)")
+            ' The company's years, currency format and user, as the program sets them on opening it.
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            Dim strPrices As String = Nothing
+            Using main As New frmMain, frm As New frmVendors
+                mSystemVariables.MainForm = main
+                frm.Show()
+                DialogPlay.Play(Sub()
+                                    frm.btnNew.PerformClick()
+                                    frm.lvwVendors.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "TOOL01").Selected = True
+                                    frm.btnEdit.PerformClick()
+                                End Sub,
+                    Function(dlg)
+                        Dim card As frmVendor = TryCast(dlg, frmVendor)
+                        If card Is Nothing Then Return False
+                        If card.blnIsNew Then
+                            If card.txtVendorNumber.Text = "" Then
+                                card.txtVendorNumber.Text = "TOOL01"
+                                card.txtVendorName.Text = "Toolmakers"
+                                card.cmdOk.PerformClick()
+                            End If
+                        ElseIf strPrices Is Nothing Then
+                            ' The vendor's item prices are on its card; the user changes its city.
+                            strPrices = String.Join(";", Enumerable.Range(1, card.flxItemVendors.Rows.Count - 1).Select(Function(r) card.flxItemVendors(r, 1) & "|" & card.flxItemVendors(r, 3)))
+                            card.txtCity.Text = "Pretoria"
+                            card.cmdOk.PerformClick()
+                        End If
+                        Return True
+                    End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Assert.Equal("WIDGET|TL-W1", strPrices)
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strVendDesc, strCity FROM tblVendors WHERE strVendName = 'TOOL01'", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("Toolmakers|Pretoria", dr(0) & "|" & dr(1))
                 End Using
             End Using
         End Sub
