@@ -34,7 +34,7 @@ Public Class FlexGroupControl
         ShowBar()
     End Sub
 
-    ' The designers bracket this control's settings with BeginInit/EndInit as they do a grid's.
+    ''' <summary>The designers bracket the control's set-up with these; the grid needs nothing done.</summary>
     Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
     End Sub
 
