@@ -54,9 +54,9 @@ Partial Public Class frmSales
             Dim lstBOMLines As List(Of Global.Palladium.DAL.InvBOM)
 
             If Not String.IsNullOrWhiteSpace(strDocId) Then
-                lstBOMLines = lstBOM.Where(Function(l) l.nLineNum = BOMRow AndAlso l.strLineId = strDocId).ToList()
+                lstBOMLines = lstBOM.Where(Function(l) l.intMainLineNo = BOMRow AndAlso l.strDocId = strDocId).ToList()
             Else
-                lstBOMLines = lstBOM.Where(Function(l) l.nLineNum = BOMRow).ToList()
+                lstBOMLines = lstBOM.Where(Function(l) l.intMainLineNo = BOMRow).ToList()
             End If
 
             If Not lstBOMLines Is Nothing Then
@@ -111,10 +111,10 @@ Partial Public Class frmSales
                     Dim lstBOMLines As List(Of Global.Palladium.DAL.InvBOM)
 
                     If Not String.IsNullOrWhiteSpace(strItemCode) Then
-                        ' Components are matched to the grid row index i through nLineNum.
-                        lstBOMLines = lstBOM.Where(Function(l) l.nLineNum = i AndAlso l.strItemCode = strItemCode).ToList()
+                        ' Components are matched to the grid row index i through intMainLineNo.
+                        lstBOMLines = lstBOM.Where(Function(l) l.intMainLineNo = i AndAlso l.strDocId = strItemCode).ToList()
                     Else
-                        lstBOMLines = lstBOM.Where(Function(l) l.nLineNum = i).ToList()
+                        lstBOMLines = lstBOM.Where(Function(l) l.intMainLineNo = i).ToList()
                     End If
 
                     If Not lstBOMLines Is Nothing Then

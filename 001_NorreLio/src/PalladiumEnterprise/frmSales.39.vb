@@ -754,11 +754,11 @@ Partial Public Class frmSales
                 ' document and line in columns 88 and 90. This has to run after every row has been
                 ' added and the BOM cards have been loaded.
                 If lstBOM IsNot Nothing AndAlso flxSales.Item(c, 88) IsNot Nothing Then
-                    For Each item In lstBOM.Where(Function(i) i.strDocNbr = flxSales.Item(c, 88) AndAlso i.intLineNbr = flxSales.Item(c, 90))
+                    For Each item In lstBOM.Where(Function(i) i.strDocId = flxSales.Item(c, 88) AndAlso i.intLineNo = flxSales.Item(c, 90))
                         item.intMainLineNo = c
                     Next
                     If listInvBinExtRowIdBOM IsNot Nothing Then
-                        For Each item2 In listInvBinExtRowIdBOM.Where(Function(i) i.strDocID = flxSales.Item(c, 88) AndAlso i.intLineNo = flxSales.Item(c, 90))
+                        For Each item2 In listInvBinExtRowIdBOM.Where(Function(i) i.strDocID = flxSales.Item(c, 88) AndAlso i.intRowId = flxSales.Item(c, 90))
                             item2.intMainRowId = c
                         Next
                     End If

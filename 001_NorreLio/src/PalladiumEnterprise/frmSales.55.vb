@@ -195,7 +195,7 @@ Partial Public Class frmSales
                                         ' A negative position means the lot was not found in the
                                         ' row's list, so it is left untouched.
                                         If Not IsNothing(intPos) AndAlso intPos >= 0 Then
-                                            serials(intPos).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLot.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                            serials(intPos).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLot.Rows(0)("intFormat")), intNextNumber)
                                         End If
                                     Next
                                 End If
@@ -251,7 +251,7 @@ Partial Public Class frmSales
                                         End If
                                         Dim intPos As Integer = currentSerials.GetIndexOfLotNumber(lstCurrentNew(intIndex).SerialNumber)
                                         If Not IsNothing(intPos) AndAlso intPos >= 0 Then
-                                            currentSerials(intPos).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intCurrentFormat, intNextNumber, Nothing)
+                                            currentSerials(intPos).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intCurrentFormat, intNextNumber)
                                         End If
                                     Next
                                 End If
@@ -279,7 +279,7 @@ Partial Public Class frmSales
                                                 End If
                                                 Dim intPos As Integer = rowSerials.GetIndexOfLotNumber(lstRowNew(intIndex).SerialNumber)
                                                 If Not IsNothing(intPos) AndAlso intPos >= 0 Then
-                                                    rowSerials(intPos).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtNext.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                                    rowSerials(intPos).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtNext.Rows(0)("intFormat")), intNextNumber)
                                                 End If
                                             Next
                                         End If
@@ -318,14 +318,14 @@ Partial Public Class frmSales
                                     Dim intNumberPart As Integer = clInvLotNumber.GetNumberPartFromCreatedLotNumber(serials(intIndex).SerialNumber, CInt(dtLot.Rows(0)("intFormat")))
                                     If Not dtLot.Rows(0)("intNextLotNumber") <= intNumberPart Then
                                         Dim intNextNumber As Integer = CInt(dtLot.Rows(0)("intNextLotNumber"))
-                                        serials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLot.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                        serials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLot.Rows(0)("intFormat")), intNextNumber)
                                     End If
                                 Else
                                     ' The number comes from the entry just before this one in the
                                     ' full list, whether or not that entry is new.
                                     Dim intNextNumber As Integer = clInvLotNumber.GetNumberPartFromCreatedLotNumber(serials(intIndex - 1).SerialNumber, CInt(dtLot.Rows(0)("intFormat")))
                                     intNextNumber += 1
-                                    serials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLot.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                    serials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLot.Rows(0)("intFormat")), intNextNumber)
                                 End If
                             End If
                         End If
@@ -371,14 +371,14 @@ Partial Public Class frmSales
                                         ' number. Lots that do exceed it keep their value.
                                         If intLastLotNumber >= intNumberPart Then
                                             Dim intNextNumber As Integer = intLastLotNumber + 1
-                                            currentSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtCurrent.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                            currentSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtCurrent.Rows(0)("intFormat")), intNextNumber)
                                         End If
                                     Else
                                         Dim intNumberPart As Integer = clInvLotNumber.GetNumberPartFromCreatedLotNumber(currentSerials(intIndex).SerialNumber, CInt(dtCurrent.Rows(0)("intFormat")))
                                         If intLastLotNumber >= intNumberPart Then
                                             Dim intNextNumber As Integer = clInvLotNumber.GetNumberPartFromCreatedLotNumber(currentSerials(intIndex - 1).SerialNumber, CInt(dtCurrent.Rows(0)("intFormat")))
                                             intNextNumber += 1
-                                            currentSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtCurrent.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                            currentSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtCurrent.Rows(0)("intFormat")), intNextNumber)
                                         End If
                                     End If
                                 End If
@@ -400,12 +400,12 @@ Partial Public Class frmSales
                                         Dim intNumberPart As Integer = clInvLotNumber.GetNumberPartFromCreatedLotNumber(rowSerials(intIndex).SerialNumber, CInt(dtNext.Rows(0)("intFormat")))
                                         If Not dtNext.Rows(0)("intNextLotNumber") <= intNumberPart Then
                                             Dim intNextNumber As Integer = CInt(dtNext.Rows(0)("intNextLotNumber"))
-                                            rowSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtNext.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                            rowSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtNext.Rows(0)("intFormat")), intNextNumber)
                                         End If
                                     Else
                                         Dim intNextNumber As Integer = clInvLotNumber.GetNumberPartFromCreatedLotNumber(rowSerials(intIndex - 1).SerialNumber, CInt(dtNext.Rows(0)("intFormat")))
                                         intNextNumber += 1
-                                        rowSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtNext.Rows(0)("intFormat")), intNextNumber, Nothing)
+                                        rowSerials(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtNext.Rows(0)("intFormat")), intNextNumber)
                                     End If
                                 End If
                             End If
