@@ -299,7 +299,7 @@ Partial Friend Class frmPurchases
                 .AddWithValue("@SQUser", mSystemVariables.PL_oCurrentUser.UserName)
                 .AddWithValue("@SQDocNumber", strDocNumber)
                 .AddWithValue("@SQOrder", OrderNumber)
-                .AddWithValue("@SQType", If(blnReturn, CInt(mEnums.PL_VendTransType.tlcVendTrInvoice) + 1, CInt(mEnums.PL_VendTransType.tlcVendTrInvoice)))
+                .AddWithValue("@SQType", If(blnReturn, CInt(mEnums.PL_VendTransType.Credit), CInt(mEnums.PL_VendTransType.tlcVendTrInvoice)))
                 .AddWithValue("@SQAmount", decSign * Math.Abs(decHomeTotal))
                 .AddWithValue("@SQAmountF", If(IsForeignDocument(), decSign * Math.Abs(nudTotal.Value), 0D))
                 .AddWithValue("@SQCurrency", If(IsForeignDocument(), strVendCurrencyCode, PL_HomeCurrencyCode))
