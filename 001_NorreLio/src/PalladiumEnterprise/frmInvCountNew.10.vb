@@ -1,5 +1,4 @@
 Imports C1.Win.C1FlexGrid
-Imports RennoLia = Palladium.DAL.DAL
 Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.DAL
 
@@ -401,7 +400,7 @@ Namespace NorreLio.PalladiumEnterprise
                                 olecmdSerialQty.Connection = cn
                                 olecmdSerialQty.Transaction = tran
 
-                                If CInt(flxAdjustment.Item(i, 14)) = CInt(PL_LotTrackingNumbers.Lot) Then
+                                If CInt(flxAdjustment.Item(i, 14)) = CInt(PL_SerialLotType.Lot) Then
                                     ' Clears the extension rows for this part, location and bin
                                     ' before the assigned serials or lots are written back. Serial
                                     ' rows are also marked Out with document 'SC'.
@@ -437,7 +436,7 @@ Namespace NorreLio.PalladiumEnterprise
                                 olecmdSerialQty.Connection = cn
                                 olecmdSerialQty.Transaction = tran
 
-                                If CInt(flxAdjustment.Item(i, 14)) = CInt(PL_LotTrackingNumbers.Lot) Then
+                                If CInt(flxAdjustment.Item(i, 14)) = CInt(PL_SerialLotType.Lot) Then
                                     olecmdSerialQty.CommandText = "UPDATE tblInvLotExt SET decQty = 0, dteUpdatedDate = GETDATE() WHERE strPartNumber = @SQstrPartNumber AND strLocName = @SQstrLocName AND lngBinId = @SQlngBinId"
                                 Else
                                     olecmdSerialQty.CommandText = "UPDATE tblInvSerialExt SET decQty = 0, intStatus = @SQintStatus, strDocID = 'SC', dteUpdatedDate = GETDATE() WHERE strPartNumber = @SQstrPartNumber AND strLocName = @SQstrLocName AND lngBinId = @SQlngBinId"
@@ -555,7 +554,7 @@ Namespace NorreLio.PalladiumEnterprise
                 'update the index table
                 '*************
 
-                Dim DAL As New RennoLia(PL_CurrentConnectionString)
+                Dim DAL As New Global.Palladium.DAL.DAL(PL_CurrentConnectionString)
                 Dim oDocument As Document
                 Dim olstDocument As List(Of Document)
 

@@ -55,7 +55,7 @@ Partial Public Class frmInvCountNew
         LoadDocument(frmSQDPicketObj.strPickedDocNumber)
 
         ' This runs after LoadDocument so the paperclip icon matches the document just loaded.
-        SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
     End Sub
     Private Sub btnPrev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrev.Click, PreviousDocumentToolStripMenuItem.Click
         Dim SqlCmd As SqlClient.SqlCommand
@@ -78,7 +78,7 @@ Partial Public Class frmInvCountNew
             ' when no neighbour exists or ClearForm refuses.
             If Not ClearForm(False, False, True) Then Exit Sub
             LoadDocument(strPrevInvCount)
-            SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
             MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
@@ -110,7 +110,7 @@ Partial Public Class frmInvCountNew
             If Not ClearForm(False, False, True) Then Exit Sub
             LoadDocument(strNextInvCount)
 
-            SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
             MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
@@ -199,7 +199,7 @@ Partial Public Class frmInvCountNew
         Try
             ' Refreshes the paperclip icon on every activation, for example after files were added
             ' in another window. Errors are only logged so activation never fails.
-            SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
             InteropHelper.LogError(ex)
         End Try
@@ -250,7 +250,7 @@ Partial Public Class frmInvCountNew
                                         End If
                                         Dim intIndex As Integer = clCurrentRow.GetIndexOfLotNumber(listLot(j).SerialNumber)
                                         If Not IsNothing(intIndex) AndAlso intIndex >= 0 Then
-                                            clCurrentRow.Item(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtInfor.Rows(0)("intFormat")), tmpNextRunningNumber, Nothing)
+                                            clCurrentRow.Item(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtInfor.Rows(0)("intFormat")), tmpNextRunningNumber, CType(Nothing, List(Of String)))
                                         End If
 
                                     Next
@@ -322,7 +322,7 @@ Partial Public Class frmInvCountNew
                                                 End If
                                                 Dim intIndex As Integer = clRow.GetIndexOfLotNumber(listLot(j).SerialNumber)
                                                 If Not IsNothing(intIndex) AndAlso intIndex >= 0 Then
-                                                    clRow.Item(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtInfor.Rows(0)("intFormat")), tmpNextRunningNumber, Nothing)
+                                                    clRow.Item(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtInfor.Rows(0)("intFormat")), tmpNextRunningNumber, CType(Nothing, List(Of String)))
                                                 End If
 
                                             Next
@@ -360,7 +360,7 @@ Partial Public Class frmInvCountNew
                                             End If
                                             Dim intIndex As Integer = clCurrentRow.GetIndexOfLotNumber(listLot(j).SerialNumber)
                                             If Not IsNothing(intIndex) AndAlso intIndex >= 0 Then
-                                                clCurrentRow.Item(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intAutoCreateSerialFormat, tmpNextRunningNumber, Nothing)
+                                                clCurrentRow.Item(intIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intAutoCreateSerialFormat, tmpNextRunningNumber, CType(Nothing, List(Of String)))
                                             End If
 
                                         Next
