@@ -23,7 +23,10 @@ Friend Module mModulePanels
                 Exit For
             End If
         Next
-        CType(Activator.CreateInstance(t, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, args, Nothing), Form).Show()
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+        ' A form whose constructor takes only optional arguments (frmBrowserAR) opens with their defaults.
+        If args.Length = 0 AndAlso t.GetConstructor(flags, Nothing, Type.EmptyTypes, Nothing) Is Nothing Then flags = flags Or Reflection.BindingFlags.OptionalParamBinding Or Reflection.BindingFlags.CreateInstance
+        CType(Activator.CreateInstance(t, flags, Nothing, args, Nothing), Form).Show()
     End Sub
 End Module
 End Namespace
