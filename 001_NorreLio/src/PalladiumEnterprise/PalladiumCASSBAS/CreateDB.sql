@@ -53,6 +53,7 @@ CREATE TABLE [dbo].[tblUsers] (
     [strCellNumber] nvarchar(100) NULL,
     [strEmail] nvarchar(255) NULL,
     [strPassword] nvarchar(255) NULL,
+    [strVendName] nvarchar(255) NULL,
     [blnIsAdmin] bit NULL DEFAULT 0,
     [blnIsLockedOut] bit NULL DEFAULT 0,
     [blnMustChange] bit NULL DEFAULT 0,
@@ -1657,7 +1658,6 @@ CREATE TABLE [dbo].[tblInv] (
     [decOrderLeadTime] decimal(19,4) NULL DEFAULT 0,
     [decMinimumLevel] decimal(19,4) NULL DEFAULT 0,
     [decMaxLevel] decimal(19,4) NULL DEFAULT 0,
-    [strVendName] nvarchar(255) NULL,
     [bitDimProSales] bit NULL DEFAULT 0,
     [strBOMNotes] nvarchar(max) NULL,
     [strInvWCCode] nvarchar(100) NULL,
@@ -5574,17 +5574,19 @@ CREATE TABLE [dbo].[tblJournalEntLY] (
 )
 GO
 
+-- In the order frmJournalEntry's LoadDocument reads it
 CREATE TABLE [dbo].[tblJournalEntryDoc] (
     [strJEDocID] nvarchar(100) NULL,
+    [lngJourID] bigint NULL,
+    [dteSystemDate] datetime NULL,
     [dteJournalDate] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
+    [strComment] nvarchar(max) NULL,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [lngJourID] bigint NULL,
-    [strComment] nvarchar(max) NULL,
     [bitIstobeReversed] bit NULL DEFAULT 0,
     [dteReverseDate] datetime NULL,
-    [dteSystemDate] datetime NULL,
-    [strUserName] nvarchar(255) NULL
+    [bitReversed] bit NULL DEFAULT 0
 )
 GO
 
@@ -5606,11 +5608,34 @@ CREATE TABLE [dbo].[tblJournalEntryDocApprovalPending] (
 )
 GO
 
+-- In the order frmJournalEntry's LoadApprovalDoc reads it (tblJournalEntryDocREDT's)
 CREATE TABLE [dbo].[tblJournalEntryDocApprovalPendingDT] (
     [strJEno] nvarchar(100) NULL,
-    [intLineNo] int NULL,
+    [intModule] int NULL,
+    [strCuVeGeID] nvarchar(100) NULL,
+    [intGeDept] int NULL,
+    [strCuVeGeDesc] nvarchar(255) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
-    [decDebits] decimal(19,4) NULL DEFAULT 0
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intTaxType] int NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
+    [strFormula] nvarchar(100) NULL,
+    [strCurrency] nvarchar(100) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [bitForeignAcct] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [bitVerified] bit NULL DEFAULT 0,
+    [intLineNo] int NULL
 )
 GO
 
@@ -5684,19 +5709,39 @@ CREATE TABLE [dbo].[tblJournalEntryDocCBRE] (
 )
 GO
 
+-- In the order frmJournalEntry's LoadDocument reads it
 CREATE TABLE [dbo].[tblJournalEntryDocDT] (
-    [intModule] int NULL,
-    [intGLNumber] nvarchar(50) NULL,
-    [strCuVeGeID] nvarchar(100) NULL,
-    [strDesc] nvarchar(255) NULL,
-    [strCuVeGeDesc] nvarchar(255) NULL,
-    [decDebits] decimal(19,4) NULL DEFAULT 0,
     [strJEDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
+    [intModule] int NULL,
+    [strCuVeGeID] nvarchar(100) NULL,
+    [intGeDept] int NULL,
+    [strCuVeGeDesc] nvarchar(255) NULL,
+    [strLineReference] nvarchar(100) NULL,
+    [strLineComment] nvarchar(max) NULL,
+    [strApply] nvarchar(100) NULL,
+    [decDebits] decimal(19,4) NULL DEFAULT 0,
     [decCredits] decimal(19,4) NULL DEFAULT 0,
+    [intGLNumber] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [intTaxType] int NULL,
+    [decLineTotExc] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [imgTaxObj] varbinary(max) NULL,
     [strCurrency] nvarchar(100) NULL,
     [decExchange] decimal(19,4) NULL DEFAULT 0,
-    [strLineReference] nvarchar(100) NULL
+    [bitForeignAcct] bit NULL DEFAULT 0,
+    [decDebitsF] decimal(19,4) NULL DEFAULT 0,
+    [decCreditsF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [decLineTotIncF] decimal(19,4) NULL DEFAULT 0,
+    [strStage] nvarchar(100) NULL,
+    [strFormula] nvarchar(100) NULL,
+    [bitVerified] bit NULL DEFAULT 0
 )
 GO
 
@@ -14651,7 +14696,10 @@ CREATE FUNCTION [dbo].[fnTblInvForLocJoin] ()
 RETURNS TABLE
 AS
 RETURN
-    SELECT * FROM [dbo].[fnTblInvLocations](NULL)
+    -- One row per item and location (tblInv.strLocName is the tblInvExt row's location, NULL for
+    -- an item stocked nowhere): its callers join tblInvExt on the part and location, and read the
+    -- account set's intGLRevenue unqualified, so the item's own intGLRevenue is left out.
+    SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit], i.[strUnitOfMeasure], i.[strDimProCode], i.[strRSTTerminalSync], i.[decMass], i.[decVolumetricWeight], i.[decW], i.[decH], i.[decD], i.[decCube], i.[decFactor], i.[bitPrintComp], i.[dteWebStoreItemUpdated], i.[bitPallet], i.[strItemSegment], i.[bitAutoBuildSameLoc], i.[bitSumComp], x.[strLocName], i.[bitAllowAdjustKitCompOnDoc], i.[bitDimProPurchases], i.[decMinimumOrderQuantity], i.[strHSCode], i.[strHSDesc], i.[decEconomicOrderQty], i.[decLastManCost], i.[decOrderLeadTime], i.[decMinimumLevel], i.[decMaxLevel], i.[strVendName], i.[bitDimProSales], i.[strBOMNotes], i.[strInvWCCode], i.[decAmount], i.[strWIPDocID], i.[bitInvExtDescOnBRQ] FROM [dbo].[fnTblInvLocations](NULL) i LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber]
 GO
 
 CREATE FUNCTION [dbo].[fnTblInvLocationsAll] ()
