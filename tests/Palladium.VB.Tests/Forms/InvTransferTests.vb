@@ -35,7 +35,7 @@ Namespace Forms
             batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
             batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0), ('SHOP', 'S1', 'Shop bin', 0)")
             batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1), ('WID-1', 'SHOP', 2, 0, 0, 0, 1, 1)")
-            batches.Add("UPDATE tblCoOpts SET bitNegInv = 0, bitManPromtekRead = NULL")
+            batches.Add("UPDATE tblCoOpts SET bitNegInv = 0")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()

@@ -53,7 +53,6 @@ CREATE TABLE [dbo].[tblUsers] (
     [strCellNumber] nvarchar(100) NULL,
     [strEmail] nvarchar(255) NULL,
     [strPassword] nvarchar(255) NULL,
-    [strVendName] nvarchar(255) NULL,
     [blnIsAdmin] bit NULL DEFAULT 0,
     [blnIsLockedOut] bit NULL DEFAULT 0,
     [blnMustChange] bit NULL DEFAULT 0,
@@ -563,7 +562,8 @@ CREATE TABLE [dbo].[tblUsers] (
     [blnESDSetupRegistration] AS (CAST(NULL AS bit)),
     [blnWRShipment] AS (CAST(NULL AS bit)),
     [bitIsEditComponentCost] AS (CAST(NULL AS bit)),
-    [blnPOSDrawerGroups] AS (CAST(NULL AS bit))
+    [blnPOSDrawerGroups] AS (CAST(NULL AS bit)),
+    [strVendName] AS (CAST(NULL AS nvarchar(255)))
 )
 GO
 
@@ -944,19 +944,19 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitCenterBM] bit NULL DEFAULT 0,
     [bitProjBM] bit NULL DEFAULT 0,
     [bitManPromtekRead] bit NULL DEFAULT 0,
-    [strManPromtekLoc] nvarchar(100) NULL,
+    [strManPromtekLoc] nvarchar(100) NULL DEFAULT '',
     [bitAllowBin] bit NULL DEFAULT 0,
-    [strCompCode] nvarchar(100) NULL,
-    [strPalladiumFTPPath] nvarchar(255) NULL,
-    [strPalladiumFTPUserId] nvarchar(100) NULL,
-    [strPalladiumFTPPassword] nvarchar(100) NULL,
+    [strCompCode] nvarchar(100) NULL DEFAULT '',
+    [strPalladiumFTPPath] nvarchar(255) NULL DEFAULT '',
+    [strPalladiumFTPUserId] nvarchar(100) NULL DEFAULT '',
+    [strPalladiumFTPPassword] nvarchar(100) NULL DEFAULT '',
     [strPromtekFTPPath] nvarchar(255) NULL,
     [strPromtekFTPUserID] nvarchar(255) NULL,
     [strPromtekFTPPassword] nvarchar(255) NULL,
     [intCBDefaultItem] int NULL DEFAULT 1,
     [intARConfirmDelDtOnSaleDoc] int NULL DEFAULT 0,
     [bitARDeliveryAdvice] bit NULL DEFAULT 0,
-    [strManPromtekBinLoc] nvarchar(100) NULL,
+    [strManPromtekBinLoc] nvarchar(100) NULL DEFAULT '',
     [bitPODRequired] bit NULL DEFAULT 0,
     [blnIRApprovalsEnable] bit NULL DEFAULT 0,
     [blnIRApprovalsDocLimitEnable] bit NULL DEFAULT 0,
@@ -14681,7 +14681,6 @@ RETURN
         i.[decOrderLeadTime],
         i.[decMinimumLevel],
         i.[decMaxLevel],
-        i.[strVendName],
         i.[bitDimProSales],
         i.[strBOMNotes],
         i.[strInvWCCode],
@@ -14699,7 +14698,7 @@ RETURN
     -- One row per item and location (tblInv.strLocName is the tblInvExt row's location, NULL for
     -- an item stocked nowhere): its callers join tblInvExt on the part and location, and read the
     -- account set's intGLRevenue unqualified, so the item's own intGLRevenue is left out.
-    SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit], i.[strUnitOfMeasure], i.[strDimProCode], i.[strRSTTerminalSync], i.[decMass], i.[decVolumetricWeight], i.[decW], i.[decH], i.[decD], i.[decCube], i.[decFactor], i.[bitPrintComp], i.[dteWebStoreItemUpdated], i.[bitPallet], i.[strItemSegment], i.[bitAutoBuildSameLoc], i.[bitSumComp], x.[strLocName], i.[bitAllowAdjustKitCompOnDoc], i.[bitDimProPurchases], i.[decMinimumOrderQuantity], i.[strHSCode], i.[strHSDesc], i.[decEconomicOrderQty], i.[decLastManCost], i.[decOrderLeadTime], i.[decMinimumLevel], i.[decMaxLevel], i.[strVendName], i.[bitDimProSales], i.[strBOMNotes], i.[strInvWCCode], i.[decAmount], i.[strWIPDocID], i.[bitInvExtDescOnBRQ] FROM [dbo].[fnTblInvLocations](NULL) i LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber]
+    SELECT i.[strPartNumber], i.[strDesc], i.[intType], i.[strCategory], i.[strAcctSet], i.[intExpAcct], i.[decCostOnPO], i.[bitUseLPPOnPO], i.[intReorderQty], i.[strBuyUnit], i.[strStockUnit], i.[decBuyToStock], i.[bitAllowPriceChg], i.[dteDateLastSale], i.[dteLastPurchase], i.[decLastPPUnit], i.[dteLastUpdated], i.[bitUseBOM], i.[intBOMQty], i.[strAddInfo], i.[bitInactive], i.[decSumAvail], i.[decSumAlloc], i.[decSumOnHand], i.[decSumValue], i.[decSumOnOrder], i.[decSumOpenQty], i.[decSumOpenValue], i.[decSumValYearStart], i.[decSumQtyYearStart], i.[decSumAmtSoldYTD], i.[decSumAmtSoldLY], i.[decSumQtySoldYTD], i.[decSumQtySoldLY], i.[decSumCOGSYTD], i.[decSumCOGSLY], i.[intSumNumTransYTD], i.[intSumNumTransLY], i.[bitAutoBuild], i.[strField1], i.[strField2], i.[strField3], i.[strField4], i.[strField5], i.[strField6], i.[strBarCode], i.[decStandardCost], i.[strBinLoc], i.[bitItemNumConvUsed], i.[strSellUnit], i.[strSellStockUnit], i.[decSellFromStock], i.[strItemSegment1], i.[strItemSegment2], i.[strItemSegment3], i.[strItemSegment4], i.[strInvNumConv], i.[bitInvSerialType], i.[strInvSerialType], i.[decRepairCharge], i.[strBarCode2], i.[bitVoucherEnabled], i.[strVoucherCode], i.[decDefSaleQty], i.[strExtendedDesc], i.[bitInvExtDescOnSI], i.[bitInvExtDescOnSO], i.[bitInvExtDescOnSQ], i.[bitInvExtDescOnSFHQ], i.[bitInvExtDescOnCR], i.[bitInvExtDescOnPI], i.[bitInvExtDescOnPO], i.[bitInvExtDescOnPQ], i.[bitWebstoreItem], i.[blnService], i.[blnInactive], i.[intGLAsset], i.[intGLExpCOGS], i.[intGLVariance], i.[decMinMarginPerc], i.[bitUseMinMarginPerc], i.[intAlertOnMinMarginPerc], i.[bitAllowHyphens], i.[bitSeg1Enabled], i.[bitSeg1Checked], i.[strSeg1Name], i.[intSeg1Attribute], i.[intSeg1Places], i.[bitSeg2Enabled], i.[bitSeg2Checked], i.[strSeg2Name], i.[intSeg2Attribute], i.[intSeg2Places], i.[bitSeg3Enabled], i.[bitSeg3Checked], i.[strSeg3Name], i.[intSeg3Attribute], i.[intSeg3Places], i.[bitSeg4Enabled], i.[bitSeg4Checked], i.[strSeg4Name], i.[intSeg4Attribute], i.[intSeg4Places], i.[bitDefault], i.[bitMethod], i.[intMin], i.[intMax], i.[intFormat], i.[bitPrintInv], i.[bitTrackExpiryDate], i.[intExpiryDateAuthGRV], i.[intExpiryDateAuthPI], i.[intExpiryDateAuthDN], i.[intExpiryDateAuthSI], i.[intExpiryDateAuthCN], i.[intExpiryDateAuthAD], i.[intExpiryDateAuthAS], i.[intExpiryDateAuthTR], i.[bitBCBreakdown], i.[strBCFlag], i.[bitBC1Enabled], i.[strBC1Type], i.[intBC1StartPos], i.[intBC1EndPos], i.[bitBC2Enabled], i.[strBC2Type], i.[intBC2StartPos], i.[intBC2EndPos], i.[bitBC3Enabled], i.[strBC3Type], i.[intBC3StartPos], i.[intBC3EndPos], i.[bitBC4Enabled], i.[strBC4Type], i.[intBC4StartPos], i.[intBC4EndPos], i.[bitBC5Enabled], i.[strBC5Type], i.[intBC5StartPos], i.[intBC5EndPos], i.[strDescription], i.[strWindow], i.[strValue], i.[decRetailValue], i.[strVendorName], i.[intDecimalQuantity], i.[decMovingAvgCost], i.[strSubCategory], i.[strSubCategoryGroup], i.[bitOtherCmp], i.[decSumManuf], i.[decTransferOrder], i.[decGoodsInTransit], i.[strUnitOfMeasure], i.[strDimProCode], i.[strRSTTerminalSync], i.[decMass], i.[decVolumetricWeight], i.[decW], i.[decH], i.[decD], i.[decCube], i.[decFactor], i.[bitPrintComp], i.[dteWebStoreItemUpdated], i.[bitPallet], i.[strItemSegment], i.[bitAutoBuildSameLoc], i.[bitSumComp], x.[strLocName], i.[bitAllowAdjustKitCompOnDoc], i.[bitDimProPurchases], i.[decMinimumOrderQuantity], i.[strHSCode], i.[strHSDesc], i.[decEconomicOrderQty], i.[decLastManCost], i.[decOrderLeadTime], i.[decMinimumLevel], i.[decMaxLevel], i.[bitDimProSales], i.[strBOMNotes], i.[strInvWCCode], i.[decAmount], i.[strWIPDocID], i.[bitInvExtDescOnBRQ] FROM [dbo].[fnTblInvLocations](NULL) i LEFT JOIN [dbo].[tblInvExt] x ON x.[strPartNumber] = i.[strPartNumber]
 GO
 
 CREATE FUNCTION [dbo].[fnTblInvLocationsAll] ()
