@@ -19,9 +19,8 @@ Namespace Forms
 
         <Fact>
         Public Sub PayablesPanelsVendorsItemAddsTheTypedVendorAndRefusesOneWithoutName()
-            ' Vendor numbers typed in one field (the company's option), a vendor category and terms set up.
+            ' Vendor numbers typed in one field (the company's option), terms set up.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCoOpts SET intPayCodeConvention = 0",
-                "INSERT INTO tblVendorCat (strVendCategory, strDesc, bitInactive) VALUES ('TRADE', 'Trade suppliers', 0)",
                 "INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, bitCOD, bitDefCustomers, bitDefVendors) VALUES ('Net 30', 2, 30, 0, 0, 0, 0)")
             Dim strRefusal As String = Nothing
             Using main As New frmMain, panel As New frmMain_AP
@@ -62,10 +61,8 @@ Namespace Forms
 
         <Fact>
         Public Sub EditedVendorKeepsItsChangesAndItsItemPrices()
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCoOpts SET intPayCodeConvention = 0",
-                "INSERT INTO tblVendorCat (strVendCategory, strDesc, bitInactive) VALUES ('TRADE', 'Trade suppliers', 0)",
-                "INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, bitCOD, bitDefCustomers, bitDefVendors) VALUES ('Net 30', 2, 30, 0, 0, 0, 1)",
-                "INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('WIDGET', 'TOOL01', 'TL-W1', 'Widget', 0, 12, 1)")
+            ' The sample company's own vendor, as InstallCompany makes it.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             ' The company's years, currency format and user, as the program sets them on opening it.
             mSysVariables.dteLYStarted = #1/1/2025#
             mSysVariables.dteCurrentYearEnds = #12/31/2026#
@@ -76,20 +73,13 @@ Namespace Forms
                 mSystemVariables.MainForm = main
                 frm.Show()
                 DialogPlay.Play(Sub()
-                                    frm.btnNew.PerformClick()
-                                    frm.lvwVendors.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "TOOL01").Selected = True
+                                    frm.lvwVendors.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Acme Supplies").Selected = True
                                     frm.btnEdit.PerformClick()
                                 End Sub,
                     Function(dlg)
                         Dim card As frmVendor = TryCast(dlg, frmVendor)
                         If card Is Nothing Then Return False
-                        If card.blnIsNew Then
-                            If card.txtVendorNumber.Text = "" Then
-                                card.txtVendorNumber.Text = "TOOL01"
-                                card.txtVendorName.Text = "Toolmakers"
-                                card.cmdOk.PerformClick()
-                            End If
-                        ElseIf strPrices Is Nothing Then
+                        If strPrices Is Nothing Then
                             ' The vendor's item prices are on its card; the user changes its city.
                             strPrices = String.Join(";", Enumerable.Range(1, card.flxItemVendors.Rows.Count - 1).Select(Function(r) card.flxItemVendors(r, 1) & "|" & card.flxItemVendors(r, 3)))
                             card.txtCity.Text = "Pretoria"
@@ -100,12 +90,12 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
 
-            Assert.Equal("WIDGET|TL-W1", strPrices)
-            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strVendDesc, strCity FROM tblVendors WHERE strVendName = 'TOOL01'", cn)
+            Assert.Equal("GADGET|AC-G1;WIDGET|AC-W1", strPrices)
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strVendDesc, strCity FROM tblVendors WHERE strVendName = 'Acme Supplies'", cn)
                 cn.Open()
                 Using dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
-                    Assert.Equal("Toolmakers|Pretoria", dr(0) & "|" & dr(1))
+                    Assert.Equal("Acme Supplies|Pretoria", dr(0) & "|" & dr(1))
                 End Using
             End Using
         End Sub

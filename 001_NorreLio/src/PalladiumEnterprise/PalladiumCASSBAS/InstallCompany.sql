@@ -523,15 +523,16 @@ GO
 INSERT INTO tblTerms (strTerm, intAllowedIn, intNetDue, intNetCalcBy, decSettleDisc, intSettleDays, intSettleCalcBy, intStatCalculated, bitCOD, bitDefCustomers, bitDefVendors, intTermType, intCalCalcBy, intISMonths, bitIsHP)
 VALUES ('30 Days', 2, 30, 0, 0, 0, 0, 0, 0, 1, 1, 0, 0, 0, 0);
 INSERT INTO tblCustomerCat (strCustCategory, strDesc, bitInactive, dteSystemDate) VALUES ('GENERAL', 'General', 0, GETDATE());
+INSERT INTO tblVendorCat (strVendCategory, strDesc, bitInactive) VALUES ('GENERAL', 'General', 0);
 INSERT INTO tblPriceData (strPricelist, strDesc, bitInactive, bitPriceIncl, dteLastUpdated) VALUES ('REGULAR', 'Regular', 0, 0, GETDATE());
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
 VALUES ('Cash Customer', 'Cash Customer', '', 'Cape Town', '', '', 'ZAR', 'ZA', '1100', 0, 0, '2026-01-01');
 INSERT INTO tblCustomers (strCustName, strCustDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAR, decCreditLimit, bitInactive, dteSince)
 VALUES ('Blue Bay Traders', 'Blue Bay Traders', '12 Harbour Street', 'Durban', '031 555 0100', 'accounts@bluebay.example', 'ZAR', 'ZA', '1100', 50000, 0, '2026-01-01');
-INSERT INTO tblVendors (strVendName, strVendDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID)
-VALUES ('Acme Supplies', 'Acme Supplies', '5 Industrial Road', 'Johannesburg', '011 555 0200', 'sales@acme.example', 'ZAR', 'ZA', '2000', '5000', 1, 0, 0, '2026-01-01', GETDATE(), NEWID());
-INSERT INTO tblVendors (strVendName, strVendDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID)
-VALUES ('City Power', 'City Power', '1 Civic Centre', 'Cape Town', '021 555 0300', '', 'ZAR', 'ZA', '2000', '6000', 0, 1, 0, '2026-01-01', GETDATE(), NEWID());
+INSERT INTO tblVendors (strVendName, strVendDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID, strStreet2, strProvince, strPostal, strCellPhone, strFax, strVAT, strCK, intDelMethod, strContact, strField1, strField2, strField3, strField4, strField5, strField6, strNotes, strCountry, strTerm, strField7, strField8, strField9, strField10, strField11, strField12, strTenderType, strWebsite, strVendCategory, strTaxCode)
+VALUES ('Acme Supplies', 'Acme Supplies', '5 Industrial Road', 'Johannesburg', '011 555 0200', 'sales@acme.example', 'ZAR', 'ZA', '2000', '5000', 1, 0, 0, '2026-01-01', GETDATE(), NEWID(), '', '', '', '', '', '', '', 0, '', '', '', '', '', '', '', '', 'South Africa', '30 Days', '', '', '', '', '', '', '', '', 'GENERAL', 'S');
+INSERT INTO tblVendors (strVendName, strVendDesc, strStreet1, strCity, strPhone, strEmail, strCurrency, strCountryCode, intGLNumberAP, intExpAcct, bitInventoryVendor, bitExpenseVendor, bitInactive, dteSince, dteLastUpdated, uID, strStreet2, strProvince, strPostal, strCellPhone, strFax, strVAT, strCK, intDelMethod, strContact, strField1, strField2, strField3, strField4, strField5, strField6, strNotes, strCountry, strTerm, strField7, strField8, strField9, strField10, strField11, strField12, strTenderType, strWebsite, strVendCategory, strTaxCode)
+VALUES ('City Power', 'City Power', '1 Civic Centre', 'Cape Town', '021 555 0300', '', 'ZAR', 'ZA', '2000', '6000', 0, 1, 0, '2026-01-01', GETDATE(), NEWID(), '', '', '', '', '', '', '', 0, '', '', '', '', '', '', '', '', 'South Africa', '30 Days', '', '', '', '', '', '', '', '', 'GENERAL', 'S');
 GO
 
 INSERT INTO tblInvCat (strCategory, strDesc, bitInactive) VALUES ('GEN', 'General', 0);
@@ -541,8 +542,8 @@ INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, st
 VALUES ('GADGET', 'Gadget', 1, 'GEN', '5000', 'Each', 'Each', 'Each', 1, 1, 25, 0, GETDATE());
 INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, strBuyUnit, strStockUnit, strSellUnit, decBuyToStock, decSellFromStock, decLastPPUnit, bitInactive, dteLastUpdated)
 VALUES ('INSTALL', 'Installation', 4, 'GEN', '4000', 'Hour', 'Hour', 'Hour', 1, 1, 0, 0, GETDATE());
-INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, decPrice, bitPreferred) VALUES ('WIDGET', 'Acme Supplies', 'AC-W1', 'Widget', 10, 1);
-INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, decPrice, bitPreferred) VALUES ('GADGET', 'Acme Supplies', 'AC-G1', 'Gadget', 25, 1);
+INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('WIDGET', 'Acme Supplies', 'AC-W1', 'Widget', 0, 10, 1);
+INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('GADGET', 'Acme Supplies', 'AC-G1', 'Gadget', 0, 25, 1);
 GO
 
 -- Value added tax: one definition (input and output accounts) and the standard-rated and exempt codes for all journals.
