@@ -50,6 +50,31 @@ Partial Public Class frmSales
     Private Const COL_COMP_MAT_COST_PRICE As Integer = SalesGridCols.bitAutobuild
     Private Const intId As Integer = SalesGridCols.RowId
 
+    ' The requisition conversion's names (frmSales.41) for the same columns.
+    Private Const strPartNumberCol As Integer = SalesGridCols.Number
+    Private Const strPartDescCol As Integer = SalesGridCols.Description
+    Private Const strLocationCol As Integer = SalesGridCols.Location
+    Private Const strOrigLocationCol As Integer = SalesGridCols.OldLocation
+    Private Const strBinCodeCol As Integer = SalesGridCols.BinCode
+    Private Const lngBinIdCol As Integer = SalesGridCols.BinId
+    Private Const decQtyCol As Integer = SalesGridCols.Qty
+    Private Const strUnitofMeasureCol As Integer = SalesGridCols.Unit
+    Private Const strStockUnitCol As Integer = SalesGridCols.StockUnit
+    Private Const intPartTypeCol As Integer = SalesGridCols.Type
+    Private Const strAccountENCol As Integer = SalesGridCols.ProjectName
+    Private Const strPartExtendedDescCol As Integer = SalesGridCols.ExtendedDescription
+    Private Const strDimProCodeCol As Integer = SalesGridCols.DimensionProfile
+    Private Const guiLineGuidCol As Integer = SalesGridCols.DimensionGUID
+    Private Const decMARGINPercentageCol As Integer = SalesGridCols.Margin
+    Private Const decSellFromStockCol As Integer = SalesGridCols.SellFromStock
+    Private Const blnAllowPriceChgCol As Integer = SalesGridCols.AllowChgPrice
+    Private Const internalImagesCol As Integer = SalesGridCols.ImageCount
+    Private Const isAutoBuildCol As Integer = SalesGridCols.bitAutobuild
+    Private Const intTaxCodePartCol As Integer = SalesGridCols.TaxCode
+    Private Const decTaxBase As Integer = SalesGridCols.Amount
+    Private Const intTaxPartExObjectCol As Integer = SalesGridCols.TaxOject
+    Private Const decTaxAmount As Integer = SalesGridCols.Tax
+
     ' The item types (column 15, the line's intType) the DA conversion reads: buyout lines carry
     ' their buyout cost, type 5 lines keep no bins (the form's other bin calls skip type 5).
     Private Enum eposInventory
