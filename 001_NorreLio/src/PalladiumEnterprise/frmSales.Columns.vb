@@ -74,6 +74,12 @@ Partial Public Class frmSales
     Private Const decTaxBase As Integer = SalesGridCols.Amount
     Private Const intTaxPartExObjectCol As Integer = SalesGridCols.TaxOject
     Private Const decTaxAmount As Integer = SalesGridCols.Tax
+    ' The line's serial/lot flag (column 43, as the DA conversion fills it), the full bin list
+    ' (column 86, as the DA and GRV conversions fill it) and the row key handed to getAllBinItems
+    ' (column 82).
+    Private Const blnHasSerialCol As Integer = SalesGridCols.InventorySerialNumber
+    Private Const strBinCodeSelectedCol As Integer = SalesGridCols.BinLocation
+    Private Const strRowIDCol As Integer = SalesGridCols.RowId
 
     ' The item types (column 15, the line's intType) the DA conversion reads: buyout lines carry
     ' their buyout cost, type 5 lines keep no bins (the form's other bin calls skip type 5).
