@@ -16,7 +16,7 @@ Partial Public Class frmSales
         If TransactionType <> SalesType.Invoice And TransactionType <> SalesType.CreditNote Then Exit Sub
         ' With credit approvals active, credits must go through the request process, so direct
         ' conversion stops here.
-        If PL_IsCreditNoteApprovalsActivated Then
+        If Global.Palladium.Common.[Shared].SystemVariables.PL_IsCreditNoteApprovalsActivated Then
             MessageBox.Show("When Credit Request Approvals is Enabled, Credit Note Creations are not allowed.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

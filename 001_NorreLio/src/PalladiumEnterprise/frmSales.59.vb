@@ -37,7 +37,7 @@ Partial Public Class frmSales
         End If
 
         Dim objPOApprovers As New ClPOApprovers
-        Dim dtEmailNotification As DataTable = objPOApprovers.GetNotificationMessages(Palladium.ViewModels.EnumProcessCode.Process.PurchaseOrder, 2)
+        Dim dtEmailNotification As DataTable = objPOApprovers.GetNotificationMessages(ClPOApprovers.ApproverType.PurchaseOrder, ClPOApprovers.ApproverNotificationType.Response_Message)
         ' A template is used only when exactly one row comes back. Zero or several rows leave both
         ' templates empty, and then no SMS or e-mail is sent.
         Dim strSMSMessage As String = If(Not IsNothing(dtEmailNotification) AndAlso dtEmailNotification.Rows.Count = 1, dtEmailNotification.Rows(0).Item("NotificationSMS"), String.Empty)
@@ -150,7 +150,7 @@ Partial Public Class frmSales
     End Sub
     Private Sub SendNotificationForRejection(dt As DataTable)
         Dim objPOApprovers As New ClPOApprovers
-        Dim dtEmailNotification As DataTable = objPOApprovers.GetNotificationMessages(Palladium.ViewModels.EnumProcessCode.Process.PurchaseOrder, 2)
+        Dim dtEmailNotification As DataTable = objPOApprovers.GetNotificationMessages(ClPOApprovers.ApproverType.PurchaseOrder, ClPOApprovers.ApproverNotificationType.Response_Message)
         ' This takes the first template row without checking the count, so it needs at least one
         ' row with non-null SMS and EMAIL text. Otherwise it throws and nothing is caught here.
         Dim strSMSMessage As String = dtEmailNotification.Rows(0).Item("NotificationSMS")
