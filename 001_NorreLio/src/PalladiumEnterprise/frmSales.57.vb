@@ -121,7 +121,7 @@ Partial Public Class frmSales
         ' A document with exactly one approver row, and that approver is the current user, is
         ' approved straight away. The priority-level checks in the other branch are skipped.
         If dtDocApproverGroupID.Rows.Count <> 0 AndAlso dtDocApproverGroupID.Rows.Count = 1 AndAlso PL_oCurrentUser.UserName = dtDocApproverGroupID.Rows(0)("strUserName") Then
-            UpdateApproverStatus(strCurrentDocNumber, cboApprovers.SelectedValue, ClPOApprovers.PQApprovalType.Approve, PL_oCurrentUser.UserName, Nothing)
+            UpdateApproverStatus(strCurrentDocNumber, cboApprovers.SelectedValue, ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName, Nothing)
             'This line of code is to send notification
             Dim dtApproversNotification As DataTable = GetUsersToWhomSendNotification(strCurrentDocNumber, Nothing, ClPOApprovers.PQApprovalType.Approve, 1, ClPOApprovers.PQUserApprovalStatus.ApprovalRequired)
             SendNotificationForResponse(dtApproversNotification, ClPOApprovers.PQUserApprovalStatus.Approved.ToString)
@@ -181,7 +181,7 @@ Partial Public Class frmSales
                 ' current level is 1 and the last is 3, so the document stays open. When only
                 ' level 3 is pending, both values are 3 and the document itself is approved.
                 If intCurrentUserPriority <> intLastApproverPriority Then
-                    UpdateApproverStatus(strCurrentDocNumber, intCurrentGroupId, ClPOApprovers.PQApprovalType.Approve, PL_oCurrentUser.UserName, Nothing)
+                    UpdateApproverStatus(strCurrentDocNumber, intCurrentGroupId, ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName, Nothing)
                     ' The connection is checked again before the next ExecuteScalar, which needs
                     ' it open.
                     If cn.State <> ConnectionState.Open Then
@@ -192,7 +192,7 @@ Partial Public Class frmSales
 
                     ' The next level is notified here only for groups whose notification order is
                     ' consecutive approval.
-                    If CInt(commandGetNotificationOrder.ExecuteScalar) = ClPOApprovers.PQApprovalTypebyNotification.ConsecutiveApproval Then
+                    If CInt(commandGetNotificationOrder.ExecuteScalar) = ClPOApprovers.PQApproverNotificationOrder.Notify_Approvers_Consecutively Then
                         'Send notification to the next priority level
                         SendConsecutiveNotificationToApprover(strCurrentDocNumber, intCurrentGroupId)
                     End If
@@ -213,7 +213,7 @@ Partial Public Class frmSales
                     FrmPODocsAwaitingApproval.grdPOApprovalDocs.DataSource = dtDocsAwaitingApproval
                     dtDocsAwaitingApproval.Dispose()
                 Else
-                    UpdateApproverStatus(strCurrentDocNumber, intCurrentGroupId, ClPOApprovers.PQApprovalType.Approve, PL_oCurrentUser.UserName, Nothing)
+                    UpdateApproverStatus(strCurrentDocNumber, intCurrentGroupId, ClPOApprovers.PQUserApprovalStatus.Approved, PL_oCurrentUser.UserName, Nothing)
                     Dim dtApproversNotification As DataTable = GetUsersToWhomSendNotification(strCurrentDocNumber, intCurrentGroupId, intCurrentUserPriority, intLastApproverPriority, ClPOApprovers.PQUserApprovalStatus.ApprovalRequired)
                     SendNotificationForResponse(dtApproversNotification, ClPOApprovers.PQUserApprovalStatus.Approved.ToString)
 
@@ -253,7 +253,7 @@ Partial Public Class frmSales
         ' Selects approvers at the lowest still-pending priority level of this group. Only
         ' approvers whose type is consecutive approval are taken, and only while the document is
         ' not cleared and has intDocType 1.
-        Dim commandToGetApprove As New SqlClient.SqlCommand("SELECT strUserName ,PreferredNotification ,intApproverGroupId FROM tblApprovalsDocLimit WHERE priorityLevel =( SELECT MIN(tblApprovalsDocLimit.priorityLevel) FROM tblApprovalsDocLimit INNER JOIN tblCNApprovalsUserTracking ON tblApprovalsDocLimit.intApproverGroupId = tblCNApprovalsUserTracking.intGroupId AND tblApprovalsDocLimit.strUserName = tblCNApprovalsUserTracking.strUserName INNER JOIN tblOrderDoc ON tblCNApprovalsUserTracking.strOrdDocID = tblOrderDoc.strOrdDocID WHERE tblCNApprovalsUserTracking.strOrdDocID = @SqlDocNumber AND tblApprovalsDocLimit.intApproverGroupId = @SqlGroupId AND tblCNApprovalsUserTracking.intApprovalStatus = 0 AND tblOrderDoc.bitCleared = 0 AND tblOrderDoc.intDocType = 1) AND intApproverGroupId = @SqlGroupId AND intApproverType = " & ClPOApprovers.PQApprovalTypebyNotification.ConsecutiveApproval, cn)
+        Dim commandToGetApprove As New SqlClient.SqlCommand("SELECT strUserName ,PreferredNotification ,intApproverGroupId FROM tblApprovalsDocLimit WHERE priorityLevel =( SELECT MIN(tblApprovalsDocLimit.priorityLevel) FROM tblApprovalsDocLimit INNER JOIN tblCNApprovalsUserTracking ON tblApprovalsDocLimit.intApproverGroupId = tblCNApprovalsUserTracking.intGroupId AND tblApprovalsDocLimit.strUserName = tblCNApprovalsUserTracking.strUserName INNER JOIN tblOrderDoc ON tblCNApprovalsUserTracking.strOrdDocID = tblOrderDoc.strOrdDocID WHERE tblCNApprovalsUserTracking.strOrdDocID = @SqlDocNumber AND tblApprovalsDocLimit.intApproverGroupId = @SqlGroupId AND tblCNApprovalsUserTracking.intApprovalStatus = 0 AND tblOrderDoc.bitCleared = 0 AND tblOrderDoc.intDocType = 1) AND intApproverGroupId = @SqlGroupId AND intApproverType = " & ClPOApprovers.PQApproverNotificationOrder.Notify_Approvers_Consecutively, cn)
         commandToGetApprove.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
         commandToGetApprove.Parameters.AddWithValue("@SqlGroupId", intGroupId)
 
