@@ -22,6 +22,11 @@ namespace Palladium.ViewModels.AcumaticaCustomer {
             this.Invoke("Login", new object[] { name, password });
         }
 
+        [SoapDocumentMethodAttribute("http://www.acumatica.com/typed/Logout", RequestNamespace="http://www.acumatica.com/typed/", ResponseNamespace="http://www.acumatica.com/typed/", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=SoapParameterStyle.Wrapped)]
+        public void Logout() {
+            this.Invoke("Logout", new object[0]);
+        }
+
         [SoapDocumentMethodAttribute("http://www.acumatica.com/typed/GetSchema", RequestNamespace="http://www.acumatica.com/typed/", ResponseNamespace="http://www.acumatica.com/typed/", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=SoapParameterStyle.Wrapped)]
         public Content GetSchema() {
             object[] results = this.Invoke("GetSchema", new object[0]);
