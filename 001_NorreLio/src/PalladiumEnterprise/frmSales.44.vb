@@ -47,7 +47,7 @@ Partial Public Class frmSales
                 End Using
 
                 If OriginalPaymentDoc <> -1 Then
-                    Dim frm As New Palladium.Views.DocumentViewer(txtDocNumber.Text)
+                    Dim frm As New Global.Palladium.Views.DocumentViewer(txtDocNumber.Text)
                     frm.ShowDialog()
                     Try
                         If cn.State <> ConnectionState.Closed Then cn.Close()
