@@ -289,10 +289,10 @@ Partial Public Class frmSales
             ' refer to the grid after the delete.
             intDeletingRowNo = e.Row
             ' Bin entries are tied to grid row numbers. Those of the deleted row are dropped
-            ' before the remaining rows are renumbered. BOM entries match on their component row.
+            ' before the remaining rows are renumbered. BOM entries match on their main (kit) row.
             listInvBinExt.RemoveAll(Function(ix) ix.intRowId = e.Row)
             listInvBinExtRowId.RemoveAll(Function(ix) ix.intRowId = e.Row)
-            listInvBinExtRowIdBOM.RemoveAll(Function(ix) ix.intComponentRowId = e.Row)
+            listInvBinExtRowIdBOM.RemoveAll(Function(ix) ix.intMainRowId = e.Row)
         End If
     End Sub
 
