@@ -24,6 +24,11 @@ Public Class ClPOApprovers
         Pending = 0
         Approved = 1
         Rejected = 2
+        ApprovalRequired = 3
+    End Enum
+
+    Friend Enum PQApprovalType
+        Approve = 1
     End Enum
 
     Friend Enum ApproverType
@@ -896,4 +901,13 @@ Public Class ClPOApprovers
 #End Region
 
 End Class
+
+''' <summary>
+''' intApproverType of the approver groups frmSales offers for a document's approval. They are the
+''' groups set up as credit note approvers (ClPOApprovers.ApproverType.CreditRequest), the same
+''' groups frmSales lists for a credit request.
+''' </summary>
+Friend Enum EnumPQApprovalType
+    SalesOrder = 2
+End Enum
 End Namespace
