@@ -54,7 +54,7 @@ Public Class JEDocApprovalPending
                      " FROM tblJournalEntryDocApprovalPending WHERE ISNULL(bitPosted, 0) = 0 ORDER BY strJENo"
         End If
         Dim dt As New DataTable
-        Using da As New SqlDataAdapter(strSQL, New SqlConnection(mSystemVariables.cn.ConnectionString))
+        Using da As New SqlDataAdapter(strSQL, New SqlConnection(mSysVariables.PL_CurrentConnectionString))
             da.Fill(dt)
         End Using
         grdDocs.DataSource = dt
