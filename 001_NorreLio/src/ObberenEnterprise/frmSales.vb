@@ -346,7 +346,7 @@ Partial Public Class frmSales
                 Case SalesType.Invoice
                     intSaleType = ARSalesTypeCRM.Invoice
                 Case SalesType.SalesOrder
-                    intSaleType = ARSalesTypeCRM.SalesOrder
+                    intSaleType = [Enum].Parse(GetType(ARSalesTypeCRM), "SalesOrder")
                 Case SalesType.Quote
                     intSaleType = ARSalesTypeCRM.Quote
                 Case SalesType.CreditRequest

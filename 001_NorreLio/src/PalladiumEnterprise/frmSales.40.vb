@@ -815,8 +815,8 @@ Namespace NorreLio.PalladiumEnterprise
                     If lstBOM IsNot Nothing Then
                         If flxSales(i, 66) IsNot Nothing Then
                             Dim oRes = From oBOM As InvBOM In lstBOM
-                                       Where oBOM.intMainLineNo Is Nothing _
-                                       AndAlso oBOM.intMainGPRowGUID.GetValueOrDefault = CType(flxSales(i, 75), Guid) _
+                                       Where oBOM.intMainLineNo = 0 _
+                                       AndAlso oBOM.strDocId = CStr(flxSales(i, 66)) _
                                        Select oBOM
 
                             For Each oBOM In oRes
@@ -826,8 +826,8 @@ Namespace NorreLio.PalladiumEnterprise
                             If listInvBinExtRowIdBOM IsNot Nothing Then
 
                                 Dim oResInvBinExt = From oInvBinExt As InvBinExt In listInvBinExtRowIdBOM
-                                                    Where oInvBinExt.intMainRowId Is Nothing _
-                                                    AndAlso oInvBinExt.intMainGPRowGUID = CType(flxSales(i, 75), Guid) _
+                                                    Where oInvBinExt.intMainRowId = 0 _
+                                                    AndAlso oInvBinExt.strDocId = CStr(flxSales(i, 66)) _
                                                     Select oInvBinExt
 
                                 For Each oInvBinExt In oResInvBinExt
@@ -839,8 +839,8 @@ Namespace NorreLio.PalladiumEnterprise
                         ElseIf flxSales(i, 67) IsNot Nothing Then
 
                             Dim oRes = From oBOM As InvBOM In lstBOM
-                                       Where oBOM.intMainLineNo Is Nothing _
-                                       AndAlso oBOM.intMainGPRowGUID.GetValueOrDefault = CType(flxSales(i, 75), Guid) _
+                                       Where oBOM.intMainLineNo = 0 _
+                                       AndAlso oBOM.strDocId = CStr(flxSales(i, 67)) _
                                        Select oBOM
 
                             For Each oBOM In oRes
@@ -850,8 +850,8 @@ Namespace NorreLio.PalladiumEnterprise
                             If listInvBinExtRowIdBOM IsNot Nothing Then
 
                                 Dim oResInvBinExt = From oInvBinExt As InvBinExt In listInvBinExtRowIdBOM
-                                                    Where oInvBinExt.intMainRowId Is Nothing _
-                                                    AndAlso oInvBinExt.intMainGPRowGUID = CType(flxSales(i, 75), Guid) _
+                                                    Where oInvBinExt.intMainRowId = 0 _
+                                                    AndAlso oInvBinExt.strDocId = CStr(flxSales(i, 67)) _
                                                     Select oInvBinExt
 
                                 For Each oInvBinExt In oResInvBinExt

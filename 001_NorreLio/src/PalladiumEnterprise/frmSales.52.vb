@@ -65,7 +65,7 @@ Partial Public Class frmSales
             Dim ListDocuBinNo = dal.ListOrderDocDADTBin(strExistingDANumber.Replace("'", ""))
             For rowIterator As Integer = 1 To flxSales.Rows.Count - 1
                 Dim ListInvDocDTBin = New List(Of InvDocDTBin)
-                ListInvDocDTBin = ListDocuBinNo.Where(Function(p) p.lngDocIntRowID = flxSales.Item(rowIterator, 88)).ToList
+                ListInvDocDTBin = ListDocuBinNo.Where(Function(p) p.intLineNo = flxSales.Item(rowIterator, 90)).ToList
                 If ListInvDocDTBin IsNot Nothing Then
                     For Each invDTbin In ListInvDocDTBin
                         If invDTbin.strDocId = CStr(flxSales.Item(rowIterator, 88)) Then
@@ -108,7 +108,7 @@ Partial Public Class frmSales
             Dim ListDocuBinNo = dal.ListInvIssReqDTBin(strExistingReqNumber.Replace("'", ""))
             For rowIterator As Integer = 1 To flxSales.Rows.Count - 1
                 Dim ListInvDocDTBin = New List(Of InvDocDTBin)
-                ListInvDocDTBin = ListDocuBinNo.Where(Function(p) p.lngDocIntRowID = flxSales.Item(rowIterator, 88)).ToList
+                ListInvDocDTBin = ListDocuBinNo.Where(Function(p) p.intLineNo = flxSales.Item(rowIterator, 90)).ToList
                 If ListInvDocDTBin IsNot Nothing Then
                     For Each invDTbin In ListInvDocDTBin
                         If invDTbin.strDocId = CStr(flxSales.Item(rowIterator, 88)) Then
@@ -174,7 +174,7 @@ Partial Public Class frmSales
 
             For rowIterator As Integer = 1 To flxSales.Rows.Count - 1
                 Dim ListInvDocDTBin = New List(Of InvDocDTBin)
-                ListInvDocDTBin = ListDocuBinNo.Where(Function(p) p.lngDocIntRowID = flxSales.Item(rowIterator, 88)).ToList
+                ListInvDocDTBin = ListDocuBinNo.Where(Function(p) p.intLineNo = flxSales.Item(rowIterator, 90)).ToList
                 If ListInvDocDTBin IsNot Nothing Then
                     For Each invDTbin In ListInvDocDTBin
                         If invDTbin.strDocId = GRVDocNumber Then
