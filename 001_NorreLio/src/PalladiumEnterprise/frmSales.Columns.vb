@@ -80,6 +80,35 @@ Partial Public Class frmSales
     Private Const blnHasSerialCol As Integer = SalesGridCols.InventorySerialNumber
     Private Const strBinCodeSelectedCol As Integer = SalesGridCols.BinLocation
     Private Const strRowIDCol As Integer = SalesGridCols.RowId
+    ' The rest of the requisition conversion's names, by what its sibling (frmSales.42, which
+    ' converts the same requisition lines by column number) writes where: 70-72 the dimension
+    ' price, type and unit, 87/88/90 the converted flag, document and line.
+    Private Const intLineNoCol As Integer = SalesGridCols.Col0
+    Private Const decProdQtyCol As Integer = SalesGridCols.StockQty
+    Private Const decReqQtyCol As Integer = SalesGridCols.RemainOnSOStock
+    Private Const decAssignQtyCol As Integer = SalesGridCols.OldQty
+    Private Const ISPartCol As Integer = SalesGridCols.OrigSOQtyStock
+    Private Const intRowColourCol As Integer = SalesGridCols.Cost
+    Private Const decLengthCol As Integer = SalesGridCols.ItemWeight
+    Private Const decDimUnitPrice As Integer = SalesGridCols.ItemWeight
+    Private Const decWidthCol As Integer = SalesGridCols.VolumetricWeight
+    Private Const strDimUOMCol As Integer = SalesGridCols.UnitOfMeasureWeight
+    Private Const UsePartsDescCol As Integer = SalesGridCols.BitContainerItem
+    Private Const IsMatrixDirtyCol As Integer = SalesGridCols.BitContainerItem
+    Private Const UseStockDimUOMCol As Integer = SalesGridCols.BitIsUpSellItem
+    Private Const IsDimensionsReceiveCol As Integer = SalesGridCols.BitUpSellItemLaunched
+    Private Const IsDimensionEnt As Integer = SalesGridCols.DelCost
+    Private Const IsDimensionColExister As Integer = SalesGridCols.SerialDimentionFlag
+    Private Const IsReqItemCol As Integer = SalesGridCols.BitDAToSI
+    Private Const strSourceDocIDCol As Integer = SalesGridCols.StrDADocNum
+    Private Const intSourceLineNoCol As Integer = SalesGridCols.DALineNo
+    Private Const IsDimensionDirtyCol As Integer = SalesGridCols.BitFromGRV
+    Private Const strDimMatSelectedCol As Integer = SalesGridCols.StrGRVDocNum
+    Private Const intDimMatRowCol As Integer = SalesGridCols.IntGRVLineNo
+    Private Const intDimMatColCol As Integer = SalesGridCols.IntSOLineNo
+    Private Const decMARGINCol As Integer = SalesGridCols.Discount
+    Private Const DefineserialsCol As Integer = SalesGridCols.SerialLot
+    Private Const guiDimProGuidCol As Integer = SalesGridCols.DimensionGUID
 
     ' The item types (column 15, the line's intType) the DA conversion reads: buyout lines carry
     ' their buyout cost, type 5 lines keep no bins (the form's other bin calls skip type 5).
