@@ -81,7 +81,28 @@ Partial Public Class frmSales
     ''' success the form shows the document as posted (blnPosted); on a failure nothing is written
     ''' and the error is shown.
     ''' </summary>
-    Private Sub ProcessInvoice(ByVal strCurrentDocNumber As String)
+    ''' <summary>
+    ''' Posts an invoice converted from a delivery advice as ProcessInvoice does. Where the
+    ''' company's accrual moves the stock on the delivery advice, the lines that came from it
+    ''' (BitDAToSI) move no stock again: their revenue goes to the item's revenue account.
+    ''' </summary>
+    Private Sub ProcessInvoiceConvert()
+        ProcessInvoice("", intDAAccrualType = DEImportExport.DA_Accrual_STOCKQTY)
+    End Sub
+    ''' <summary>Posts an invoice converted from a requisition, as ProcessInvoice does.</summary>
+    Private Sub ProcessInvoiceConvertReq()
+        ProcessInvoice("")
+    End Sub
+    ''' <summary>
+    ''' Marks the credit request just recorded by ProcessDocument as a repair (tblOrderDoc.bitIsRepair).
+    ''' </summary>
+    Private Sub SaveSO()
+        If cn.State <> ConnectionState.Open Then cn.Open()
+        Dim cmdRepair As New SqlClient.SqlCommand("UPDATE tblOrderDoc SET bitIsRepair = 1 WHERE strOrdDocID = @SQDoc", cn)
+        cmdRepair.Parameters.AddWithValue("@SQDoc", txtDocNumber.Text)
+        cmdRepair.ExecuteNonQuery()
+    End Sub
+    Private Sub ProcessInvoice(ByVal strCurrentDocNumber As String, Optional ByVal blnDAStockMoved As Boolean = False)
         Dim blnCredit As Boolean = (TransactionType = SalesType.CreditNote)
         Dim Trans As SqlClient.SqlTransaction = Nothing
         Try
@@ -232,7 +253,15 @@ Partial Public Class frmSales
                 cmdLine.ExecuteNonQuery()
 
                 ' A line without a quantity (a note or a zero line) moves no stock and earns nothing.
-                If decStockQty <> 0 Then oInvEntries.Add(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), decStockQty, intLine, False, 0, 0, Math.Round(decTotExc * decRate, 2))
+                If decStockQty <> 0 AndAlso blnDAStockMoved AndAlso CBool(flxSales(r, SalesGridCols.BitDAToSI)) Then
+                    Dim cmdRev As New SqlClient.SqlCommand("SELECT TOP 1 ISNULL(intGLRevenue,0) FROM fnTblInvForLocJoin() tblInv LEFT JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber AND tblInv.strLocName = tblInvExt.strLocName LEFT JOIN tblAccountSets ON tblInvExt.strAcctSet = tblAccountSets.strAcctSet WHERE tblInv.strPartNumber = @SQPart AND (tblInv.strLocName = @SQLoc OR tblInv.strLocName IS NULL)", cn, Trans)
+                    cmdRev.Parameters.AddWithValue("@SQPart", CStr(flxSales(r, COL_PARTNO)))
+                    cmdRev.Parameters.AddWithValue("@SQLoc", CStr(flxSales(r, COL_STORAGE_BIN)))
+                    Dim strRevenue As String = CStr(cmdRev.ExecuteScalar())
+                    dicTax(strRevenue) = If(dicTax.ContainsKey(strRevenue), dicTax(strRevenue), 0D) + Math.Round(decTotExc * decRate, 2)
+                ElseIf decStockQty <> 0 Then
+                    oInvEntries.Add(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), decStockQty, intLine, False, 0, 0, Math.Round(decTotExc * decRate, 2))
+                End If
 
                 'Tax by its linked account
                 Dim oTaxLine As clTaxLine = TryCast(flxSales(r, COL_TAX_LINE), clTaxLine)
@@ -257,7 +286,8 @@ Partial Public Class frmSales
                 End With
             Next
             For Each kvp As KeyValuePair(Of String, Decimal) In dicTax
-                ' Tax is a credit on an invoice; a credit note's negative tax is a debit.
+                ' Tax (and a converted delivery advice's revenue) is a credit on an invoice; a credit
+                ' note's negative amount is a debit.
                 oJournal.AddEntry(kvp.Key, Math.Abs(kvp.Value), kvp.Value > 0, strDocNumber, intDept)
                 decCredits += kvp.Value
             Next
