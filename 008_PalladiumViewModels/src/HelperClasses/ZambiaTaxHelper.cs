@@ -60,5 +60,31 @@ namespace Palladium.ViewModels.HelperClasses
             if (!taxLine.LineNotValid)
                 line.Tax = taxLine.ReturnTotalTax();
         }
+
+        /// <summary>
+        /// Has the document's lines signed by the Electronic Signature Device at the address the
+        /// company holds (tblESDRegisterConfig); the device's answer becomes the EFD details. False
+        /// when no device is set or it cannot be reached: the caller abandons the save.
+        /// </summary>
+        public static bool ZambiaCountryTransaction(Palladium.Entities.CommonEntity.ZambiaCountryTransactionHelperEntity entity)
+        {
+            try
+            {
+                var device = new Palladium.BusinessService.ZambiaEFDRegisterConfigService().GetEFDRegisterConfig();
+                if (device == null) return false;
+                string request = Newtonsoft.Json.JsonConvert.SerializeObject(entity.SalesEntities);
+                using (var client = new System.Net.WebClient())
+                {
+                    client.Headers["Content-Type"] = "application/json";
+                    string answer = client.UploadString("http://" + device.IPAddress + ":" + device.Port + "/signInvoice", request);
+                    entity.EFDInvoiceData = new Palladium.Entities.CommonEntity.EFDInvoiceEntity { IsZambiaTransaction = true, RequestData = request, ResponseData = answer };
+                }
+                return true;
+            }
+            catch (System.Exception)
+            {
+                return false;
+            }
+        }
     }
 }
