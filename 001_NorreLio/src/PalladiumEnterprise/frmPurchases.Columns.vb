@@ -121,6 +121,15 @@ Partial Friend Class frmPurchases
         LinkedDetailPricelist = 4
     End Enum
 
+    ''' <summary>
+    ''' tblPricelists.intPriceListType of a list marked up on cost (1, PriceListType.OurListPricelist):
+    ''' its prices are in the home currency, so a foreign vendor is not offered it, as frmSales and
+    ''' the customer card treat it for a foreign customer.
+    ''' </summary>
+    Private Enum PriceListTp
+        Currency = PriceListType.OurListPricelist
+    End Enum
+
     ''' <summary>tblPricelistsItemsMaster.intType of the lists marked up by item (the queries' @SqlType2, @SqlType4).</summary>
     Private Enum PricelistItemType
         ItemCode = 2

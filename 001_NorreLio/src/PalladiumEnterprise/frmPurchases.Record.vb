@@ -440,5 +440,40 @@ Partial Friend Class frmPurchases
         btnAdjust.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' The optional line fields dialog over the lines that hold an item (dialog columns 2 to 13,
+    ''' the grid's line fields 29 to 40), as frmSales' OptionalFields: in mandatory mode it opens
+    ''' only when a required field is empty; OK writes the fields back to the lines. Returns the
+    ''' dialog's result, or None when it did not open.
+    ''' </summary>
+    Private Function OptionalFields(Optional ByVal blnMandatory As Boolean = False) As DialogResult
+        Dim lstRows As New List(Of Integer)
+        For i As Integer = 1 To flxPurchases.Rows.Count - 1
+            If Len(CStr(flxPurchases(i, GridColumn.PartNumber))) > 0 Then lstRows.Add(i)
+        Next
+        If lstRows.Count = 0 Then Return DialogResult.None
+
+        Dim OptDialog As New frmOptDocLines(frmOptDocLines.LoadType.Purchases, blnMandatory)
+        For Each i As Integer In lstRows
+            With OptDialog.flxOptional.Rows.Add
+                .Item(1) = CStr(flxPurchases(i, GridColumn.PartNumber))
+                For c As Integer = 0 To 11
+                    .Item(c + 2) = CStr(flxPurchases(i, GridColumn.LineField1 + c))
+                Next
+            End With
+        Next
+        If blnMandatory AndAlso OptDialog.GoodToGo Then Return DialogResult.None
+
+        Dim result As DialogResult = OptDialog.ShowDialog(Me)
+        If result = DialogResult.OK Then
+            For r As Integer = 1 To OptDialog.flxOptional.Rows.Count - 1
+                For c As Integer = 0 To 11
+                    flxPurchases(lstRows(r - 1), GridColumn.LineField1 + c) = If(OptDialog.flxOptional(r, c + 2) Is Nothing, "", CStr(OptDialog.flxOptional(r, c + 2)))
+                Next
+            Next
+        End If
+        Return result
+    End Function
+
 End Class
 End Namespace

@@ -2,6 +2,7 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmPurchasesHistory
     Friend Sub New(Optional ByVal PartNumber As String = "")
         InitializeComponent()
+        AddHandler fgcPurchases.Grid.MouseDoubleClick, AddressOf fgcPurchases_Grid_MouseDoubleClick
         ' An empty part number matches no rows, so the grid stays empty.
         RefreshPurchaseInfo(PartNumber)
         Me.Text = PartNumber & " - Purchase History"
@@ -82,7 +83,7 @@ Public Class frmPurchasesHistory
         End Try
     End Sub
 
-    Private Sub fgcPurchases_Grid_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fgcPurchases.Grid.MouseDoubleClick
+    Private Sub fgcPurchases_Grid_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim PurchaseID As String = Me.fgcPurchases.Grid.GetDataDisplay(fgcPurchases.Grid.Row, fgcPurchases.Grid.Cols("Document").Index)
         ' A blank document cell is ignored.
         If Len(PurchaseID) <> 0 Then
