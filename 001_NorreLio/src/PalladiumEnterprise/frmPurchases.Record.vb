@@ -440,6 +440,27 @@ Partial Friend Class frmPurchases
         btnAdjust.Enabled = True
     End Sub
 
+
+    ''' <summary>
+    ''' Record (toolbar and File menu), which no handler started: files the document through
+    ''' FileRecord, the button's Tag and blnRecordInProgress marking a record in progress (the
+    ''' grid's edits read the Tag) so a second click is ignored, as the bulk request for
+    ''' quotation's Record does.
+    ''' </summary>
+    Private Sub mnuFileRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRecord.Click, mnuFileRecord.Click
+        If blnRecordInProgress = True Or btnRecord.Tag = "Record" Then Exit Sub
+        Try
+            blnRecordInProgress = True
+            btnRecord.Tag = "Record"
+            Me.Cursor = Cursors.WaitCursor
+            FileRecord()
+        Finally
+            Me.Cursor = Cursors.Default
+            blnRecordInProgress = False
+            btnRecord.Tag = ""
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The optional line fields dialog over the lines that hold an item (dialog columns 2 to 13,
     ''' the grid's line fields 29 to 40), as frmSales' OptionalFields: in mandatory mode it opens
