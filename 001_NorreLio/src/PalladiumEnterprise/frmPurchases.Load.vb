@@ -8,7 +8,8 @@ Partial Friend Class frmPurchases
     ''' Readies the form as the bulk RFQ form readies itself: the data layer, bin lists and tax
     ''' codes, the purchase options of tblCoOpts (automatic notes, required-by days, department and
     ''' reference rules, process totals, vendor department), the delivery locations, departments,
-    ''' terms and tender types, the picker's date range, then a cleared form with its next number.
+    ''' document fields, buyers, terms and tender types, the picker's date range, then a cleared
+    ''' form with its next number.
     ''' </summary>
     Private Sub LoadTheForm()
         Try
@@ -53,9 +54,37 @@ Partial Friend Class frmPurchases
                 End Using
             End If
 
-            ' Terms allowed in purchases (intAllowedIn 0 everywhere, 1 purchases only).
+            ' The document fields' captions (tblOptFields strPayDoc1-12, the purchase documents'
+            ' fields) and, for each captioned field, whether Record requires it (bitPayDoc1-12),
+            ' keyed by its box's name as FileRecord finds it, as the delivery advice reads its own.
+            dicMandatoryFields = New Dictionary(Of String, Boolean)
+            Dim strOptSql As String = "SELECT "
+            For intField As Integer = 1 To 12
+                strOptSql &= "ISNULL(strPayDoc" & intField & ",''), ISNULL(bitPayDoc" & intField & ",0)" & If(intField < 12, ", ", " FROM tblOptFields")
+            Next
+            Using dr As SqlDataReader = New SqlCommand(strOptSql, cn).ExecuteReader
+                If dr.Read Then
+                    For intField As Integer = 1 To 12
+                        If Len(CStr(dr((intField - 1) * 2))) = 0 Then Continue For
+                        Me.Controls.Find("lblField" & intField, True)(0).Text = CStr(dr((intField - 1) * 2)) & ":"
+                        dicMandatoryFields.Add("cboField" & intField, CBool(dr((intField - 1) * 2 + 1)))
+                    Next
+                End If
+            End Using
+
+            ' The active buyers (tblBuyers), after an empty entry: a document without a buyer
+            ' shows the first entry, one with a buyer finds it by name.
+            cboBuyer.Items.Clear()
+            cboBuyer.Items.Add("")
+            Using dr As SqlDataReader = New SqlCommand("SELECT strBuyerName FROM tblBuyers WHERE bitInactive = 0 ORDER BY strBuyerName", cn).ExecuteReader
+                While dr.Read
+                    cboBuyer.Items.Add(CStr(dr(0)))
+                End While
+            End Using
+
+            ' Terms allowed in purchases (intAllowedIn 1 payables, 2 both), as the vendor list reads them.
             cboTerms.Items.Clear()
-            Using dr As SqlDataReader = New SqlCommand("SELECT DISTINCT strTerm FROM tblTerms WHERE (intAllowedIn = 0 OR intAllowedIn = 1)", cn).ExecuteReader
+            Using dr As SqlDataReader = New SqlCommand("SELECT DISTINCT strTerm FROM tblTerms WHERE (intAllowedIn = 1 OR intAllowedIn = 2)", cn).ExecuteReader
                 While dr.Read
                     cboTerms.Items.Add(CStr(dr(0)))
                 End While
@@ -76,6 +105,26 @@ Partial Friend Class frmPurchases
             ErrorDialog.Show(ex, Me, False)
         End Try
         ClearForm(True)
+    End Sub
+
+    ''' <summary>
+    ''' The vendor button (cmdVendLookup), which no handler started: the vendor picked in the
+    ''' vendor picker becomes the document's vendor, its settings are read (terms, department,
+    ''' currency, tax code, discount, tender) and the document opens for entry (status, ship-to,
+    ''' lines), as the bulk request for quotation sets a vendor on the documents it makes;
+    ''' ChangeVendor does the same for a document that already has lines.
+    ''' </summary>
+    Private Sub cmdVendLookup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdVendLookup.Click
+        Using frmV As New frmVendorPickerNew(True, "", "", Date.MinValue, False, "", Nothing)
+            If frmV.ShowDialog(Me) <> DialogResult.OK OrElse Len(frmV.strVendNumberPicked) = 0 Then Exit Sub
+            txtVendNumber.Text = frmV.strVendNumberPicked
+        End Using
+        RetrieveVendorSettings(False)
+        GetVendorDescription()
+        cboStatusType.Enabled = True
+        txtShipTo.ReadOnly = False
+        flxPurchases.AllowEditing = True
+        flxPurchases.AllowDelete = True
     End Sub
 
     ''' <summary>The vendor's name for the document's vendor number (vendorName).</summary>

@@ -282,10 +282,10 @@ Partial Friend Class frmPurchases
     ''' A List(Of Integer) accepts duplicates, and Contains scans every entry. Adding the same row
     ''' number twice keeps two entries, and Remove takes out only the first.
     ''' </summary>
-    Private List_exists_RowWarn As List(Of Integer)
+    Private List_exists_RowWarn As New List(Of Integer)
 
     'REV: 19-NOV-2019
-    Friend DimensionsList As List(Of LineDimensionProfile) 'REV:16-SEP-2019 - Created to know if there are any dimensions in the dimensions list. To denote the color coded border underline dimension button for purchases detail.
+    Friend DimensionsList As New List(Of LineDimensionProfile) 'REV:16-SEP-2019 - Created to know if there are any dimensions in the dimensions list. To denote the color coded border underline dimension button for purchases detail.
     Private daterange As List(Of Date)
 
     'REV: 7-DEC-2020
@@ -322,7 +322,7 @@ Partial Friend Class frmPurchases
     ''' Keep the Global prefix, as on dal, or Palladium binds to the NorreLio.Palladium namespace
     ''' instead of the root one.
     ''' </summary>
-    Private listPurchaseTargetBudgetInfo As List(Of Global.Palladium.DAL.InvPurchaseTargetBudgetInfo)
+    Private listPurchaseTargetBudgetInfo As New List(Of Global.Palladium.DAL.InvPurchaseTargetBudgetInfo)
 
     Private blnIsNewAssetAdded As Boolean   'rev:15-NOV-2021 : To revert sequence no
 
@@ -334,13 +334,13 @@ Partial Friend Class frmPurchases
 
     ' REV:15-MAR-2022
     ' Object to hold all items purchased at different prices.
-    Private lstPurchasePrice As List(Of ClPurchasePrice)
+    Private lstPurchasePrice As New List(Of ClPurchasePrice)
     ''' <summary>
     ''' These lists follow the same rule as the bin lists above: they are separate only if created
     ''' separately, and assigning one to another field shares a single list.
     ''' </summary>
-    Private lstOldPurchasePrice As List(Of ClPurchasePrice)
-    Private lstTempPurchasePrice As List(Of ClPurchasePrice)
+    Private lstOldPurchasePrice As New List(Of ClPurchasePrice)
+    Private lstTempPurchasePrice As New List(Of ClPurchasePrice)
 
     ' REV:27-MAR-2022
 
