@@ -402,9 +402,13 @@ Partial Friend Class frmPurchases
         Return If(CDec(Val(flxPurchases(intRow, 8))) = 0, CDec(flxPurchases(intRow, 4)), CDec(flxPurchases(intRow, 8)))
     End Function
 
-    ''' <summary>A line's total without its tax (column 14 less column 13).</summary>
+    ''' <summary>
+    ''' A line's total without its tax, as CalcTotals sums the subtotal: its tax line's (column 15)
+    ''' subtotal, else column 14.
+    ''' </summary>
     Private Function LineTotalExc(ByVal intRow As Integer) As Decimal
-        Return CDec(flxPurchases(intRow, 14)) - CDec(flxPurchases(intRow, 13))
+        Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, 15), clTaxLine)
+        Return If(oTax IsNot Nothing, oTax.ReturnSubTotal, CDec(flxPurchases(intRow, 14)))
     End Function
 
     ''' <summary>

@@ -887,7 +887,7 @@ namespace C1.Win.C1FlexGrid
                 cb.SelectedIndex = cb.Items.Cast<MapItem>().ToList().FindIndex(m => CompareValues(m.Key, value, false) == 0);
                 ed = cb;
             }
-            else if (list != null && list != "..." && list != "|...")
+            else if (!string.IsNullOrEmpty(list) && list != "..." && list != "|...")
             {
                 bool editable = list.StartsWith("|");
                 var cb = new ComboBox { DropDownStyle = editable ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList };

@@ -1,0 +1,123 @@
+' 001's purchases (frmPurchases): an order for the sample vendor Acme Supplies, recorded, then
+' converted to its supplier invoice (stock in, the vendor's balance and the ledger) and reloaded by
+' number, against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class PurchasesTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        Private Shared Sub Invoke(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object())
+            target.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, args)
+        End Sub
+
+        ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
+        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+            Assert.True(flx.StartEditing(row, col))
+            flx.Editor.Text = strValue
+            flx.FinishEditing(False)
+        End Sub
+
+        Private Shared Function Scalar(ByVal strCompany As String, ByVal strSql As String) As String
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand(strSql, cn)
+                cn.Open()
+                Return String.Format(Globalization.CultureInfo.InvariantCulture, "{0}", cmd.ExecuteScalar())
+            End Using
+        End Function
+
+        <Fact>
+        Public Sub OrderForAcmeIsInvoicedIntoStockTheVendorsBalanceAndTheLedger()
+            ' The store the widgets are kept in, under a stock account set; a tender on account.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)",
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "UPDATE tblInv SET strAcctSet = 'STOCK', strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strExtendedDesc = '', decMass = 0, decVolumetricWeight = 0, strUnitOfMeasure = '', strDimProCode = '', decCostOnPO = 0, bitUseLPPOnPO = 0 WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Account', 'On account', '2000', 0, 1, 2)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN"}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim strOrder As String, strInvoice As String
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                ' A new order, as the vendor browser opens one; the vendor button's picker, then
+                ' five widgets typed into the first line, then Record.
+                Using po As New frmPurchases(frmPurchases.PurchaseType.PurchaseOrder, False)
+                    DialogPlay.Play(Sub() po.Show(), Function(dlg) False)
+                    Dim intQuietTicks As Integer
+                    DialogPlay.Play(Sub() po.cmdVendLookup.PerformClick(),
+                        Function(dlg)
+                            Dim picker = TryCast(dlg, frmVendorPickerNew)
+                            If picker Is Nothing Then Return False
+                            Dim ctl = TryCast(GetType(frmVendorPickerNew).GetProperty("_pickercontrol", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(picker), Global.Palladium.Controls.VendWinPickerControl)
+                            If picker.tmrCapture.Enabled OrElse ctl Is Nothing OrElse ctl.thisView Is Nothing OrElse ctl.thisView.RowCount = 0 Then intQuietTicks = 0 : Return True
+                            intQuietTicks += 1
+                            If intQuietTicks < 3 Then Return True
+                            ctl.thisView.FocusedRowHandle = 0
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Equal("Acme Supplies", po.txtVendNumber.Text)
+                    DialogPlay.Play(Sub() Edit(po.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
+                    DialogPlay.Play(Sub() Edit(po.flxPurchases, 1, 4, "5"), Function(dlg) False)
+                    po.txtShipTo.Text = "Main store"
+                    DialogPlay.Play(Sub() po.btnRecord.PerformClick(), Function(dlg) False)
+                    strOrder = po.txtDocNumber.Text
+                End Using
+                Assert.Equal("PO-000000001", strOrder)
+                Assert.Equal("Acme Supplies|5.0000|50.0000", Scalar(strCompany, "SELECT P.strVendName + '|' + CAST(D.decBuyQty AS varchar) + '|' + CAST(D.decLineTotExc AS varchar) FROM tblOrderDocP P INNER JOIN tblOrderDocPDT D ON P.strOrdPDocID = D.strOrdPDocID"))
+
+                ' The supplier invoice converted from the order, with the vendor's invoice number.
+                Using pi As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice, False)
+                    DialogPlay.Play(Sub()
+                                        pi.Show()
+                                        Invoke(pi, "LoadDocumentForConversion", strOrder, False)
+                                    End Sub, Function(dlg) False)
+                    pi.txtVendInvNo.Text = "ACME-7"
+                    pi.cboPayment.SelectedItem = "Account"
+                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                    strInvoice = pi.txtDocNumber.Text
+                End Using
+                Assert.Equal("PI-000000001", strInvoice)
+
+                ' Reloaded by its number as the purchase history opens it.
+                Using pi As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice, False)
+                    DialogPlay.Play(Sub()
+                                        pi.Show()
+                                        pi.LoadPI(strInvoice)
+                                    End Sub, Function(dlg) False)
+                    Assert.Equal("Acme Supplies|ACME-7|WIDGET|5", pi.txtVendNumber.Text & "|" & pi.txtVendInvNo.Text & "|" & CStr(pi.flxPurchases(1, 1)) & "|" & CDec(pi.flxPurchases(1, 4)).ToString("0"))
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            ' Stock in, the order cleared, the vendor owing the total with tax, the journal balanced.
+            Assert.Equal("5.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("True", Scalar(strCompany, "SELECT bitCleared FROM tblOrderDocP WHERE strOrdPDocID = 'PO-000000001'"))
+            Dim strTotal As String = Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDocP WHERE strInvPDocID = 'PI-000000001'")
+            Assert.Equal(strTotal, Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
+            Assert.Equal(strTotal, Scalar(strCompany, "SELECT decInvAmount FROM tblVendTrans WHERE strInvPDocID = 'PI-000000001'"))
+            Assert.Equal(strTotal & "|" & strTotal, Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'PI-000000001'"))
+        End Sub
+
+    End Class
+
+End Namespace
