@@ -575,6 +575,15 @@ Public Module mEnums
         MF_Jobs = 1
     End Enum
 
+    ''' <summary>
+    ''' The change an inventory issue's authorisation is kept for (clAuthTrack.ChangeType): an item
+    ''' issued outside the budget or over it. Numbered after the change types clAuthTrack names.
+    ''' </summary>
+    Public Enum PL_AuditDocChangeType
+        Non_Budget = 13
+        Overbudget = 14
+    End Enum
+
     Public Enum AuthType
         Sales = 0
         Purchases = 1

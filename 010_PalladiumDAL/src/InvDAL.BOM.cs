@@ -120,6 +120,18 @@ namespace Palladium.DAL
 
         /// <summary>The sales form's name for the bin id (lngBinId).</summary>
         public long lngBinNo { get { return lngBinId; } set { lngBinId = value; } }
+
+        /// <summary>The delivery advice's name for the default flag (bitDefault).</summary>
+        public bool chrIsDefault { get { return bitDefault; } set { bitDefault = value; } }
+
+        /// <summary>The adjustment form's name for the quantity taken from this bin (decIssueQty).</summary>
+        public decimal decQty { get { return decIssueQty; } set { decIssueQty = value; } }
+
+        /// <summary>The adjustment form's name for the document line (intRowId).</summary>
+        public int RowID { get { return intRowId; } set { intRowId = value; } }
+
+        /// <summary>The bin row's key, which the adjustment form matches against its line's column 23.</summary>
+        public string rowguid { get; set; }
     }
 
     /// <summary>

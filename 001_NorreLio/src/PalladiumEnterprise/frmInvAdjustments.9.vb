@@ -2,7 +2,6 @@ Imports Palladium.DAL
 Imports Palladium.Entities
 Imports Palladium.ViewModels
 Imports NorreLio.Palladium.Common.Settings
-Imports My
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmInvAdjustments
     Inherits System.Windows.Forms.Form
@@ -57,7 +56,7 @@ Partial Public Class frmInvAdjustments
                     ' entry.
                     If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
                     Dim oFormsetSettings As New clFormsSets
-                    Dim ReportSettings As FormSetting = oFormsetSettings.LBL
+                    Dim ReportSettings As String = oFormsetSettings.LBL
 
                     Dim lstLabelsPrinted As New List(Of LabelPrintingEntity)
 

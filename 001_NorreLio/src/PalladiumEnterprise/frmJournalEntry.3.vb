@@ -61,11 +61,11 @@ Partial Public Class frmJournalEntry
                                 End Select
                                 Dim foreignRevaluation As DataTable
                                 ' Bank (GL) accounts pass the extra True flag to the query. AP and
-                                ' AR rows use the default.
+                                ' AR rows pass False, the wizard's default.
                                 If CStr(flxEntries(i, tcMODULE)) = "GL" Then
                                     foreignRevaluation = dal.GetForeignRevaluationDetails(flxEntries(i, tcMODULE), flxEntries(i, tcVENUMBER), dtpDate.Text, mSystemVariables.PL_HomeCurrencyCode, True)
                                 Else
-                                    foreignRevaluation = dal.GetForeignRevaluationDetails(flxEntries(i, tcMODULE), flxEntries(i, tcVENUMBER), dtpDate.Text, mSystemVariables.PL_HomeCurrencyCode)
+                                    foreignRevaluation = dal.GetForeignRevaluationDetails(flxEntries(i, tcMODULE), flxEntries(i, tcVENUMBER), dtpDate.Text, mSystemVariables.PL_HomeCurrencyCode, False)
                                 End If
                                 If foreignRevaluation.Rows.Count > 0 Then
                                     ' Every detail row writes into the same focused wizard row.

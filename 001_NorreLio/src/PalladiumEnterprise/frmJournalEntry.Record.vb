@@ -43,6 +43,9 @@ Partial Public Class frmJournalEntry
     Private blnAllowLinkedJE As Boolean
     Private blnIsReRevaluatedForeignCurrency As Boolean
     Private dal As Global.Palladium.DAL.DAL
+    ' Set by FrmPODocsAwaitingApproval: the form opens on that pending entry for its approver.
+    Public blnLoadApproverDoc As Boolean
+    Public strApproverDocNumber As String
 
     Public Sub New()
         InitializeComponent()
@@ -88,6 +91,21 @@ Partial Public Class frmJournalEntry
         dtpDate.Value = mSysVariables.dteSessionDate
         ClearForm(True, True)
         ValidateGridAddNewIfNeeded()
+        If blnLoadApproverDoc Then
+            ' As frmSales in approval mode: only the approval controls stay on the toolbar.
+            For Each item As ToolStripItem In ToolStrip1.Items
+                item.Visible = False
+            Next
+            MenuStrip1.Visible = False
+            btnApprove.Visible = True
+            btnDecline.Visible = True
+            btnFiles.Alignment = ToolStripItemAlignment.Right
+            btnFiles.Visible = True
+            cboApprovers.Visible = True
+            lblApprovers.Visible = True
+            cboApprovers.Enabled = False
+            LoadApprovalDoc(strApproverDocNumber)
+        End If
     End Sub
 
     ''' <summary>Keeps the two currency boxes together and takes the rate of the chosen one.</summary>
