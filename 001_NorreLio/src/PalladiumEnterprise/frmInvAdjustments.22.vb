@@ -117,11 +117,10 @@ Partial Public Class frmInvAdjustments
                     InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, 0D, i, True,
                                  CDec(flxAdjustment(i, ColAcc.NewValue)) - CDec(flxAdjustment(i, ColAcc.CurrentValue)),
                                  StockRevaluation:=True)
-                ElseIf decQty > 0 Then
-                    ' Stock in comes at the line's cost; stock out leaves at the average cost.
-                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, decQty, i, True, CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
                 Else
-                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, decQty, i)
+                    ' Stock moves at the line's amount (for stock out the grid's cost is the
+                    ' average cost), which WriteJournalEnrtries posts to the write-off account.
+                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, decQty, i, True, CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
                 End If
 
                 Dim lngBinID As Long

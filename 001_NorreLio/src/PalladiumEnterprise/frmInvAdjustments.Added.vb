@@ -4,6 +4,11 @@ Imports NorreLio.Palladium.Common.Settings
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmInvAdjustments
 
+    ''' <summary>New clears the form (asking first about unrecorded lines) for the next document.</summary>
+    Private Sub btnNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNew.Click, mnuFileNew.Click
+        ClearForm(False, False, True)
+    End Sub
+
     ''' <summary>
     ''' With requisition approvals in use, lists the requisition approvers (ClPOApprovers'
     ''' Inventory approver type) whose document limit covers the requisition's total, keeping the

@@ -1,0 +1,98 @@
+' 001's stock adjustments (frmInvAdjustments, the Inventory panel's Adjustments item): stock taken
+' in at the line's cost and out at the average cost, each adjustment one journal against the
+' write-off account, against the sample company (CreateDB + InstallCompany) on the SQL Server
+' stand-in.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class InvAdjustmentsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub StockInAndOutMoveOnHandAndLedgerValue()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'STOCK', 'Each', 1, 0)")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 10, 0, 10, 0, 25, 0)")
+            batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1)")
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstErrors As New List(Of String)
+            Dim strNumbers As New List(Of String)
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Adjustments").Tag))
+                                End Using
+                                Using frm As frmInvAdjustments = Application.OpenForms.OfType(Of frmInvAdjustments)().Single()
+                                    Dim adjust = Sub(strQty As String, strCost As String)
+                                                     Edit(frm, 1, 1, "WID-1")
+                                                     Edit(frm, 1, 4, strQty)
+                                                     If strCost IsNot Nothing Then Edit(frm, 1, 7, strCost)
+                                                     frm.btnRecord.PerformClick()
+                                                     strNumbers.Add(If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text))
+                                                 End Sub
+                                    adjust("4", "3") ' 4 in at 3.00
+                                    frm.btnNew.PerformClick()
+                                    adjust("-7", Nothing) ' 7 out at the average cost (37 / 14)
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.Empty(lstErrors)
+            Assert.Equal({"IAJ-000000001", "IAJ-000000002"}, strNumbers)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("7.0000|18.5000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WID-1' AND strLocName = 'MAIN'"))
+                Assert.Equal("-6.50", value("SELECT CAST(CAST(SUM(decDebits - decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt WHERE intGLNumber = '1200'"))
+                Assert.Equal("2", value("SELECT COUNT(*) FROM tblInvAdjDoc"))
+            End Using
+        End Sub
+
+        ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
+        Private Shared Sub Edit(ByVal frm As frmInvAdjustments, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+            Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm.flxAdjustment
+            Assert.True(flx.StartEditing(row, col))
+            flx.Editor.Text = strValue
+            flx.FinishEditing(False)
+        End Sub
+
+    End Class
+
+End Namespace
