@@ -176,7 +176,7 @@ Partial Public Class frmSales
     Friend strOrigDocNumber As String = ""
 
     Friend blnCreditRequestConvert As Boolean = False '29-Jan-2021 - GC-5337
-    Dim blnSalesCycleBilling As Boolean = False
+    Friend blnSalesCycleBilling As Boolean = False
     Dim blnSalesFreehandQuotes As Boolean = False '21-Sep-2021 - E0005942
     Dim strSalesFQDocNumber As String = "" 'FBN-8748
     Dim blnDiscountLine As Boolean = False
@@ -196,7 +196,7 @@ Partial Public Class frmSales
     Friend formPaymentPlanDeposit As New frmPaymentPlanDeposit(False) '11-Sep-2020 - PC005321
     Friend blnIsSplitPmtUsed As Boolean = False '15-Sep-2020 - PC005321
     Dim blnAutoInvokeSplitPmt As Boolean = False '16-Sep-2020 - PC005321
-    Dim strOnAccount As String = "On Account"
+    Friend strOnAccount As String = "On Account"
     Dim blnLoading As Boolean = False 'GP007196 - tender defaulting
 
     ''' <summary>
@@ -306,10 +306,10 @@ Partial Public Class frmSales
     Friend blnPartialBackordersAllowed As Boolean = False
 
     '19-Jan-2020 - D0006354
-    Private strEDI As String = ""
-    Private strPONumber As String = ""
-    Private strStoreGLN As String = ""
-    Private strCustomerGLN As String = ""
+    Friend strEDI As String = ""
+    Friend strPONumber As String = ""
+    Friend strStoreGLN As String = ""
+    Friend strCustomerGLN As String = ""
 
     '21-Sep-2023
     Friend blnMustStartNewAfterRecord As Boolean = True
