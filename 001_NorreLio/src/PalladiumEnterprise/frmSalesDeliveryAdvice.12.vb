@@ -411,7 +411,7 @@ Namespace NorreLio.PalladiumEnterprise
                                 ' The status text is one status digit followed by a document ID.
                                 ' For "1XY42", lastStatus is 1, strLastDoc is "XY42" and LastDoc
                                 ' becomes "XY". That assignment is skipped only when the status
-                                ' equals InvSerialStatus.LastDocNumber and "XY42" matches
+                                ' equals PL_SerialNumberStatus.Allocated and "XY42" matches
                                 ' DocNumber, ignoring case. The text must be at least three
                                 ' characters long. Lot rows and lines with column 54 set skip this
                                 ' block.
@@ -422,7 +422,7 @@ Namespace NorreLio.PalladiumEnterprise
                                     If substrStatus.Length > 0 Then
                                         strDocID = substrStatus.Substring(1, 2)
                                         iLastDocStatus = 0
-                                        iLastDocStatus = InvSerialStatus.LastDocNumber
+                                        iLastDocStatus = PL_SerialNumberStatus.Allocated
                                         If lastStatus <> iLastDocStatus Or (StrComp(DocNumber, strLastDoc, CompareMethod.Text) <> 0) Then oSerialNumber.LastDoc = substrStatus.Substring(1, 2)
                                     End If
                                     'It checks if the last status is in Sales Order & if its ID is same as this order

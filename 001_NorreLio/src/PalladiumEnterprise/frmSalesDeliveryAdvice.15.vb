@@ -466,21 +466,21 @@ Namespace NorreLio.PalladiumEnterprise
 
                         Dim FoundRecord As Predicate(Of InvBinExt)
 
-                        If CInt(.Item(i, 19)) <> InvType.Service Then
+                        If CInt(.Item(i, 19)) <> PL_InvItemType.Service Then
                             getAllBinItems(.Item(i, 1), .Item(i, 3), .Item(i, 60), txtDocNumber.Text)
 
 
                         End If
 
-                        If CInt(.Item(i, 19)) <> InvType.Serial Then
+                        If CInt(.Item(i, 19)) <> PL_InvItemType.PL_INV_SERIAL Then
 
 
                             ' The lambda reads i, but FindIndex runs straight away, so it always
                             ' sees the current row.
                             FoundRecord = Function(Item As InvBinExt)
                                               Return Item.strPartNumber.Equals(.Item(i, 1)) AndAlso
-                                                  Item.strLocationCode.Equals(.Item(i, 3)) AndAlso
-                                                  Item.intLineNo.Equals(.Item(i, 60))
+                                                  Item.strLocName.Equals(.Item(i, 3)) AndAlso
+                                                  Item.intRowId.Equals(.Item(i, 60))
                                           End Function
 
 
@@ -489,8 +489,8 @@ Namespace NorreLio.PalladiumEnterprise
                             If res1 < 0 Then
                                 FoundRecord = Function(Item As InvBinExt)
                                                   Return Item.strPartNumber.Equals(.Item(i, 1)) AndAlso
-                                                  Item.strLocationCode.Equals(.Item(i, 3)) AndAlso
-                                                  Item.intBinID.Equals(.Item(i, 59))
+                                                  Item.strLocName.Equals(.Item(i, 3)) AndAlso
+                                                  Item.lngBinId.Equals(.Item(i, 59))
                                               End Function
 
                                 res1 = listInvBinExt.FindIndex(FoundRecord)

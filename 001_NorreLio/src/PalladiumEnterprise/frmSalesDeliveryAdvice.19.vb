@@ -202,7 +202,7 @@ Partial Public Class frmSalesDeliveryAdvice
                             Case Else
                                 ' FOC lines are exempt from the bin requirement. The requirement
                                 ' only applies when PL_BinAllow is on, and it reads column 63.
-                                If PL_BinAllow = True And CInt(flxSales(intRow, 19)) <> LineStatus.FOC And Len(CStr(flxSales(intRow, 63))) = 0 Then
+                                If PL_BinAllow = True And CInt(flxSales(intRow, 19)) <> PL_InvItemType.Service And Len(CStr(flxSales(intRow, 63))) = 0 Then
                                     Throw New InvalidUserOperationException("Line #" & intRow & " Does Not Have a Bin Location.")
                                 End If
                                 ' Zero quantities are rejected, but negative ones pass these

@@ -44,7 +44,7 @@ Partial Public Class frmSalesDeliveryAdvice
                     If mSystemVariables.PL_BinAllow Then
                         ' Search order is the default bin for the location and part first, then
                         ' any bin for them.
-                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase) AndAlso x.chrIsDefault)
+                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase) AndAlso x.bitDefault)
                         If binIndex < 0 Then
                             binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase))
                             If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase)).Count = 1 Then
@@ -54,7 +54,7 @@ Partial Public Class frmSalesDeliveryAdvice
                     Else
                         ' Without PL_BinAllow, the first two searches match on location only and
                         ' ignore the part number.
-                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso x.chrIsDefault)
+                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso x.bitDefault)
                         If binIndex < 0 Then
                             binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase))
                             If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase)).Count = 1 Then
@@ -71,7 +71,7 @@ Partial Public Class frmSalesDeliveryAdvice
                     Else
                         ' Any bin found on this path is only prefilled. The picker still opens,
                         ' and no quantity is charged against the prefilled bin here.
-                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.chrIsDefault)
+                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.bitDefault)
                         If binIndex < 0 Then
                             binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber))
                             If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber)).Count = 1 Then
@@ -94,7 +94,7 @@ Partial Public Class frmSalesDeliveryAdvice
                     ' location's bin is charged.
                     AdjustPreviousLocationQty(row)
                     If mSystemVariables.PL_BinAllow Then
-                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.chrIsDefault)
+                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.bitDefault)
                         If binIndex < 0 Then
                             binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber))
                             If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber)).Count = 1 Then
@@ -102,7 +102,7 @@ Partial Public Class frmSalesDeliveryAdvice
                             End If
                         End If
                     Else
-                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.chrIsDefault)
+                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.bitDefault)
                         If binIndex < 0 Then
                             binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber))
                             If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(strPartNumber, x.strPartNumber)).Count = 1 Then
@@ -124,7 +124,7 @@ Partial Public Class frmSalesDeliveryAdvice
                             End If
                         End If
                     Else
-                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso x.chrIsDefault)
+                        binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase) AndAlso x.bitDefault)
                         If binIndex < 0 Then
                             binIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase))
                             If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) String.Equals(x.strLocName, strLocation, StringComparison.OrdinalIgnoreCase)).Count = 1 Then
@@ -149,7 +149,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         If mSystemVariables.PL_BinAllow Then
                             ' With PL_BinAllow set, only the default bin matches here. A row on a
                             ' non-default bin falls through and the picker opens.
-                            binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber AndAlso x.strBinCode = strBinCode AndAlso x.chrIsDefault)
+                            binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber AndAlso x.strBinCode = strBinCode AndAlso x.bitDefault)
                         Else
                             binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber AndAlso x.strBinCode = strBinCode)
                         End If
@@ -164,7 +164,7 @@ Partial Public Class frmSalesDeliveryAdvice
                                 End If
                             End If
                         Else
-                            binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber AndAlso x.chrIsDefault)
+                            binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber AndAlso x.bitDefault)
                             If binIndex < 0 Then
                                 binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber)
                                 If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) x.strLocName = strLocation AndAlso x.strPartNumber = strPartNumber).Count = 1 Then
@@ -197,7 +197,7 @@ Partial Public Class frmSalesDeliveryAdvice
             Else
                 ' Rows without bin allocation get the default bin, or else the first bin for the
                 ' part at the location. No quantity is charged and the picker never opens.
-                binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.chrIsDefault)
+                binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso String.Equals(strPartNumber, x.strPartNumber) AndAlso x.bitDefault)
                 If binIndex < 0 Then
                     binIndex = listInvBinExt.FindIndex(Function(x) x.strLocName = strLocation AndAlso String.Equals(strPartNumber, x.strPartNumber))
                     If binIndex < 0 AndAlso listInvBinExt.Where(Function(x) x.strLocName = strLocation AndAlso String.Equals(strPartNumber, x.strPartNumber)).Count = 1 Then
@@ -327,7 +327,7 @@ Partial Public Class frmSalesDeliveryAdvice
             ' For rows without bin allocation, the bin columns are reset to the location's default
             ' bin for the part, or else its first bin, whatever strBinCode was passed in.
             If Not CInt(flxSales.Item(row, COL_BINALLOW)) = 1 Then
-                newBinIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, CStr(flxSales.Item(row, COL_LOCNAME)), StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase) AndAlso x.chrIsDefault)
+                newBinIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, CStr(flxSales.Item(row, COL_LOCNAME)), StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase) AndAlso x.bitDefault)
                 If newBinIndex < 0 Then
                     newBinIndex = listInvBinExt.FindIndex(Function(x) String.Equals(x.strLocName, CStr(flxSales.Item(row, COL_LOCNAME)), StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(x.strPartNumber, strPartNumber, StringComparison.OrdinalIgnoreCase))
                 End If

@@ -52,7 +52,7 @@ Partial Public Class frmSalesDeliveryAdvice
     ''' </summary>
     Private Sub PrepareBinForAdjust()
         Try
-            If dal Is Nothing Then dal = New Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+            If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
             listInvBinExtRowId.Clear()
 
             Dim listPartDocBin = dal.ListOrderDocDADTBin(txtDocNumber.Text)
@@ -129,7 +129,7 @@ Partial Public Class frmSalesDeliveryAdvice
             ' picking bins are counted.
             Dim cmdPallet As New SqlCommand("SELECT * FROM tblInvLocBin WHERE strLocName=@SQstrLocName AND bitPickingBin=1 AND bitInactive=0", cn)
             cmdPallet.Parameters.AddWithValue("@SQstrLocName", CStr(flxSales(intRow, 3)))
-            Using dtrPallets As DataTableReader = Palladium.Controls.JSqlCommand.ExecuteReader(cmdPallet)
+            Using dtrPallets As DataTableReader = Global.Palladium.Controls.JSqlCommand.ExecuteReader(cmdPallet)
                 If dtrPallets.HasRows Then
                     getBinStock = getBinStock + " AND tblPickTicketsDTBin.bitPickingBin=1"
                     blnBinPicking = True
@@ -151,7 +151,7 @@ Partial Public Class frmSalesDeliveryAdvice
             Dim listDocumentBinDT As List(Of InvDocDTBin) = New List(Of InvDocDTBin)
             Dim strBinCode As String = ""
             Dim strBinId As String = ""
-            Using dtrBins As DataTableReader = Palladium.Controls.JSqlCommand.ExecuteReader(getBinStockCmd)
+            Using dtrBins As DataTableReader = Global.Palladium.Controls.JSqlCommand.ExecuteReader(getBinStockCmd)
                 If dtrBins.HasRows Then
                     Do While dtrBins.Read
                         If listDocumentBinDT IsNot Nothing Then
@@ -217,7 +217,7 @@ Partial Public Class frmSalesDeliveryAdvice
     ''' listInvBinExtRowIdBOM without clearing it first.
     ''' </summary>
     Private Sub LoadBOMDoc(ByVal docID As String, ByVal transactionType As String)
-        dal = New Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+        dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
         lstBOM = dal.GetItemBOM(dtpDocDate.Value, "", "", docID, transactionType, 0, 0, 0, "")
 
         For intRow As Integer = 0 To lstBOM.Count - 1
@@ -246,7 +246,7 @@ Partial Public Class frmSalesDeliveryAdvice
     ''' the current grid row (flxSales.Row), and the line id comes from row.
     ''' </summary>
     Private Sub LoadBOM(ByVal row As Integer, Optional ByVal IsReset As Boolean = True)
-        dal = New Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+        dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
 
         If IsReset Then
             If lstBOM.FindIndex(Function(x) x.strDocId = flxSales(row, 61)) >= 0 Then
@@ -340,7 +340,7 @@ Partial Public Class frmSalesDeliveryAdvice
 
     Private Sub SaveBOMs(ByVal cn As SqlConnection, ByVal Trans As SqlTransaction,
                          ByVal blnAdjust As Boolean)
-        dal = New Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+        dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
 
         ' When adjusting an existing document, its stored components are deleted first so that the
         ' save rewrites them rather than adding to them. The delete and the save share Trans, so a

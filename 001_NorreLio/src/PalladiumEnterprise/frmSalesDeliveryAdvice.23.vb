@@ -166,7 +166,7 @@ Partial Public Class frmSalesDeliveryAdvice
         ' Row 0 is the header, so a count above 1 means there is at least one data row.
         If lngRowCount > 1 Then
             'disable the load BOM button if it's not an AB kit parent
-            If CInt(flxSales.Item(flxSales.Row, 19)) = clsPALSYSIni.InvType.Service Then
+            If CInt(flxSales.Item(flxSales.Row, 19)) = PL_InvItemType.Service Then
                 btnLoadBOM.Enabled = False
             ElseIf Not String.IsNullOrWhiteSpace(CStr(flxSales.Item(flxSales.Row, 1))) Then
 
@@ -205,7 +205,7 @@ Partial Public Class frmSalesDeliveryAdvice
             For l As Integer = 1 To lngRows - 1
                 If CInt(flxSales.Item(l, 19)) = 1 Then
                     Dim dblBinQty As Object = listInvBinExtRowId.Where(Function(s)
-                                                                           Return s.intMainLineNo = flxSales.Item(l, 0)
+                                                                           Return s.intMainRowId = flxSales.Item(l, 0)
                                                                        End Function).Sum(Function(s)
                                                                                              Return s.decIssueQty
                                                                                          End Function)

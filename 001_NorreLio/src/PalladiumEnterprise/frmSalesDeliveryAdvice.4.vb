@@ -189,7 +189,7 @@ Partial Public Class frmSalesDeliveryAdvice
 
                 Catch ex As Exception
                     ErrorDialog.Show(ex, Me)
-                    Me.flxPurchases.Focus()
+                    Me.flxSales.Focus()
                     Exit Sub
                 End Try
             End If

@@ -513,7 +513,7 @@ Partial Public Class frmSalesDeliveryAdvice
                 lstFileName = New List(Of String)
 
                 ' The user is asked about attached files only when the document has at least one.
-                If GetDocumentCount(txtDocNumber.Text, mSysVariables.PL_CurrentConnectionString, "") > 0 Then
+                If General.GetDocumentCount(txtDocNumber.Text, mSysVariables.PL_CurrentConnectionString, "") > 0 Then
                     If MessageBox.Show("Would You Like To Include Attached Files Within The Email?", Windows.Forms.Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         lstFileName = GetAttachedFiles()
                     End If

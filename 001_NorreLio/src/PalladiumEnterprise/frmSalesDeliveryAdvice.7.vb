@@ -31,9 +31,9 @@ Partial Public Class frmSalesDeliveryAdvice
 
                         Me.flxSales.Item(Row, 4) = System.Math.Round(CDec(Me.flxSales.Item(Row, 4)), Me.intDecPlaces)
 
-                        ' Recurring interim invoices may carry negative quantities. Every other
+                        ' Service lines may carry negative quantities. Every other
                         ' type has the sign flipped and a warning shown.
-                        If CDec(Me.flxSales.Item(Row, 4)) < 0 AndAlso CInt(Me.flxSales.Item(Row, 19)) <> Palladium.Entities.Enums.clTemplate.mEnums.InvoiceType.RecurringInterimInvoice Then
+                        If CDec(Me.flxSales.Item(Row, 4)) < 0 AndAlso CInt(Me.flxSales.Item(Row, 19)) <> PL_InvItemType.Service Then
                             Me.flxSales.Item(Row, 4) = CDec(Me.flxSales.Item(Row, 4)) * -1
                             If Me.btnRecord.Tag = "Record" Then Me.btnRecord.Tag = ""
                             MessageBox.Show("Sell Quantity cannot be negative for inventory items (service is ok) on non invoice documents.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -67,7 +67,7 @@ Partial Public Class frmSalesDeliveryAdvice
 
 
                         'Set Whether to Invoice at Short Delivery Quantity or Full Quantity
-                        If CInt(Me.flxSales.Item(Row, 19)) = Palladium.Entities.Enums.clTemplate.mEnums.InvoiceType.RecurringInterimInvoice Then
+                        If CInt(Me.flxSales.Item(Row, 19)) = PL_InvItemType.Service Then
 
                             ' Example for other types: sell 3 with column 16 at 12 gives stock 36,
                             ' rounded to 4 places.
@@ -93,13 +93,9 @@ Partial Public Class frmSalesDeliveryAdvice
                         Dim decUnDisc As Decimal
                         Dim decDisc As Decimal
 
-                        ' Delivery advice lines are priced on the sell quantity. Every other type
-                        ' is priced on the stock quantity.
-                        If CInt(Me.flxSales.Item(Row, 19)) = Palladium.Entities.Enums.clTemplate.mEnums.InvoiceType.SalesDeliveryAdvice Then
-                            decShortQty = CDec(Me.flxSales.Item(Row, 4))
-                        Else
-                            decShortQty = CDec(Me.flxSales.Item(Row, 8))
-                        End If
+                        ' Delivery advice lines (all this form holds) are priced on the sell
+                        ' quantity.
+                        decShortQty = CDec(Me.flxSales.Item(Row, 4))
 
                         decPrice = CDec(Me.flxSales.Item(Row, 10))
                         decDisc = 0
@@ -243,7 +239,7 @@ TaxErr1:
                     Me.flxSales.Item(Row, 8) = System.Math.Round(CDec(Me.flxSales.Item(Row, 8)), Me.intDecPlaces)
 
 
-                    If CDec(Me.flxSales.Item(Row, 8)) < 0 AndAlso CInt(Me.flxSales.Item(Row, 19)) <> Palladium.Entities.Enums.clTemplate.mEnums.InvoiceType.RecurringInterimInvoice Then
+                    If CDec(Me.flxSales.Item(Row, 8)) < 0 AndAlso CInt(Me.flxSales.Item(Row, 19)) <> PL_InvItemType.Service Then
                         Me.flxSales.Item(Row, 8) = CDec(Me.flxSales.Item(Row, 8)) * -1
                         If Me.btnRecord.Tag = "Record" Then Me.btnRecord.Tag = ""
                         MessageBox.Show("Stock Quantity cannot be negative for inventory items (service is ok) on non invoice documents.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -253,7 +249,7 @@ TaxErr1:
                     ' Only recurring interim invoices copy the stock quantity back to the sell
                     ' quantity. Other types keep their sell quantity and only have its sign
                     ' aligned below.
-                    If CInt(Me.flxSales.Item(Row, 19)) = Palladium.Entities.Enums.clTemplate.mEnums.InvoiceType.RecurringInterimInvoice Then
+                    If CInt(Me.flxSales.Item(Row, 19)) = PL_InvItemType.Service Then
                         Me.flxSales.Item(Row, 4) = Me.flxSales.Item(Row, 8)
                     End If
 
@@ -271,11 +267,7 @@ TaxErr1:
                     Dim decDisc As Decimal
 
 
-                    If CInt(Me.flxSales.Item(Row, 19)) = Palladium.Entities.Enums.clTemplate.mEnums.InvoiceType.SalesDeliveryAdvice Then
-                        decShortQty = CDec(Me.flxSales.Item(Row, 4))
-                    Else
-                        decShortQty = CDec(Me.flxSales.Item(Row, 8))
-                    End If
+                    decShortQty = CDec(Me.flxSales.Item(Row, 4))
 
 
                     decPrice = CDec(Me.flxSales.Item(Row, 10))

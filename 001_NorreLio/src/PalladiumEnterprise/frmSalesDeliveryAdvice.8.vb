@@ -112,7 +112,7 @@ Partial Public Class frmSalesDeliveryAdvice
                     'Deal with Sales Bins
                     '--------------------------------------------------------------------------------------------------
                     Dim CurrentListBin As List(Of InvBinExt) = (From p In listInvBinExtRowId
-                                      Where p.RowId = .Item(Row, 49)).ToList
+                                      Where p.intRowId = .Item(Row, 49)).ToList
                     Dim cn As New frmSerialNumbers(blnPosted, txtDocNumber.Text, Row, .Item(Row, 1), .Item(Row, 3), decCF, intSerialLength, intStartsFrom, intSerialType, blnSerialNumberTracking, intTranType, blnExpiryDate, intAutDA, frmSerialNumbers.TranType.SalesInvoice, txtSONumber.Text, strInvSerialType, StrDimProCode, rwIsDimensional, False, blnDimPosInd, False, False, .Item(Row, 59), False, CurrentListBin, False, False, blnAutomaticLotNumberCreation, "", intAutoCreateLotFrom, False, intNextLotNumber, dtpDocDate.Value, intDaysExpire)
                     cn.lstSerialNum = lstLots
                     ' Repainting is suspended while the grid is filled cell by cell. It has to be
