@@ -11,7 +11,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' Shows the related items grid; column 0 holds the part number and column 3 the quantity, which is
 ''' rounded after every edit.
 ''' </summary>
-Public Class frmInvUpsell
+Public Class frmUpsellAddMultiItems
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         DialogResult = DialogResult.OK
         Close()

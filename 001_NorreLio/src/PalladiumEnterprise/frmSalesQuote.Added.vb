@@ -254,5 +254,14 @@ Partial Public Class frmSalesQuote
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Records the quote. Its tables in the company schema (tblOrderDocQ/DT) lack most of the
+    ''' columns LoadDocument reads back, so recording is refused until they and this save are
+    ''' written.
+    ''' </summary>
+    Private Sub ProcessDocument()
+        ErrorDialog.Show(New InvalidUserOperationException("Recording a freehand quote is not available."), Me)
+    End Sub
+
 End Class
 End Namespace
