@@ -21,12 +21,12 @@ Namespace NorreLio.PalladiumEnterprise
             blnIsFromPI = blnIsFromPIForm
         End Sub
 
-        Dim CenterID As String = Nothing
+        Friend CenterID As Guid? = Nothing
 
         Private Sub UserControl_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
             ' WPF can raise Loaded more than once, for example after re-parenting. Every database
             ' read and default in this routine then runs again.
-            dal = New DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+            dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
 
             Dim windowSource = TryCast(PresentationSource.FromVisual(Me), HwndSource)
             If windowSource IsNot Nothing Then
@@ -38,8 +38,8 @@ Namespace NorreLio.PalladiumEnterprise
             End If
 
             'Get Company options
-            Dim lstCompanyOptions As List(Of DAL.CompanyOptions)
-            Dim selectedAsset As DAL.Asset
+            Dim lstCompanyOptions As List(Of Global.Palladium.DAL.CompanyOptions)
+            Dim selectedAsset As Global.Palladium.DAL.Asset
             lstCompanyOptions = dal.CompanyOptions_SelectAll()
             ' Only the first company options row is used. An empty result throws here, and this
             ' routine has no handler for it.
@@ -121,12 +121,12 @@ Namespace NorreLio.PalladiumEnterprise
                 String.IsNullOrWhiteSpace(selectedAsset.strDepreciationCode4) AndAlso
                 String.IsNullOrWhiteSpace(selectedAsset.strDepreciationCode5) AndAlso
                 cboAssetTypes.SelectedIndex > -1 Then
-                    Dim assetTypeFilter As New DAL.AssetType
+                    Dim assetTypeFilter As New Global.Palladium.DAL.AssetType
                     assetTypeFilter.bitInactive = False
                     ' The preset lookup is limited to active types with the selected code, and
                     ' only the first match is used.
                     assetTypeFilter.strCode = CType(cboAssetTypes.SelectedValue, String)
-                    Dim assetTypeList As List(Of DAL.AssetType) = dal.AssetTypes_Search(assetTypeFilter)
+                    Dim assetTypeList As List(Of Global.Palladium.DAL.AssetType) = dal.AssetTypes_Search(assetTypeFilter)
                     If assetTypeList.Count > 0 Then
                         cboMethodOther1.SelectedValue = assetTypeList(0).strDepreciationCode1
                         cboMethodOther2.SelectedValue = assetTypeList(0).strDepreciationCode2
@@ -167,9 +167,9 @@ Namespace NorreLio.PalladiumEnterprise
                 dtePickerStartDate = DateAdd(DateInterval.Month, -1, Settings.mSysVariables.dteSessionDate)
                 dtePickerEndDate = Settings.mSysVariables.dteCurrentYearEnds
 
-                Dim assetTypeFilter As New DAL.AssetType
+                Dim assetTypeFilter As New Global.Palladium.DAL.AssetType
                 assetTypeFilter.bitInactive = False
-                Dim assetTypeList As List(Of DAL.AssetType) = dal.AssetTypes_Search(assetTypeFilter)
+                Dim assetTypeList As List(Of Global.Palladium.DAL.AssetType) = dal.AssetTypes_Search(assetTypeFilter)
 
                 ' The current selection is saved before ItemsSource is replaced, because the old
                 ' selection is lost with the old list. It is restored only when it was not empty.
@@ -574,14 +574,14 @@ Namespace NorreLio.PalladiumEnterprise
 
 #Region "Variables"
 
-        Dim blnLoading As Boolean = False
+        Friend blnLoading As Boolean = False
         Dim CenterString As String
         ''' <summary>
         ''' This is replaced at load by the first company options row.
         ''' </summary>
-        Dim companyOptions As New DAL.CompanyOptions
+        Dim companyOptions As New Global.Palladium.DAL.CompanyOptions
 
-        Private inventoryImagesListData As New List(Of ImageDataDetail)
+        Friend inventoryImagesListData As New List(Of ImageDataDetail)
         Private blnIsFromPI As Boolean = False
 
 #End Region

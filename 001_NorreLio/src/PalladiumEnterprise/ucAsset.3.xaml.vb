@@ -212,7 +212,7 @@ Partial Public Class ucAsset
         End If
     End Sub
 
-    Private Sub btnDeleteHistory_Click(sender As Object, e As Windows.RoutedEventArgs)
+    Private Sub btnDeleteHistory_Click(sender As Object, e As Windows.RoutedEventArgs) Handles btnDeleteHistory.Click
         ' Returns before the Try, so the history is not refreshed when nothing is selected.
         If dgDeprecationHist.SelectedItems.Count = 0 Then Exit Sub
 
@@ -330,7 +330,7 @@ Partial Public Class ucAsset
                     oJournal.dtpDate.Value = mSysVariables.dteSessionDate
                     oJournal.Hide()
 
-                    oJournal.ShowDialoag()
+                    oJournal.ShowDialog()
                 End If
             End If
 

@@ -99,7 +99,7 @@ Partial Public Class ucAsset
     ''' Total for each history column is the sum of its rows plus that column's opening accumulated
     ''' depreciation. For example, rows of 100 and 150 with an opening amount of 500 give 750.
     ''' </summary>
-    Private Sub dgDeprecationHist_CustomSummary(sender As Object, e As DevExpress.Data.CustomSummaryEventArgs)
+    Private Sub dgDeprecationHist_CustomSummary(sender As Object, e As DevExpress.Data.CustomSummaryEventArgs) Handles dgDeprecationHist.CustomSummary
         If e.IsTotalSummary Then
             If e.SummaryProcess = DevExpress.Data.CustomSummaryProcess.Start Then
                 ' depreciationAmount is one field shared by all five columns. Each column's Start,

@@ -79,7 +79,7 @@ Public Class ucAssetRepairs
     ''' Runs on text changes and grid cell edits. It expects a line to be selected and the grid to
     ''' hold a List(Of Asset).
     ''' </summary>
-    Private Sub Validation()
+    Private Sub Validation() Handles TableView5.CellValueChanged
         If Me.txtCostType.Text.Length > 0 Then
             Dim assetRepair As Global.Palladium.DAL.AssetRepair
             Dim decTotalAssetCost As Decimal = 0
@@ -280,7 +280,7 @@ Public Class ucAssetRepairs
         End Try
     End Sub
 
-    Private Sub lvDocumentLines_SelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs)
+    Private Sub lvDocumentLines_SelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles lvDocumentLines.SelectionChanged
         ' When blnIsFromPI is set, line selection never reloads the header or the grid.
         If blnIsFromPI = False Then
             If Me.lvDocumentLines.SelectedItems.Count > 0 Then
@@ -348,7 +348,7 @@ Public Class ucAssetRepairs
     ''' Saves the current header inputs and grid list under the selected line's key, replacing the
     ''' entry built at load.
     ''' </summary>
-    Private Sub dgItems_LostFocus(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub dgItems_LostFocus(sender As Object, e As System.Windows.RoutedEventArgs) Handles dgItems.LostFocus
         If IsPurchaseInvoiceAdjust = True Then
             Dim assetList = TryCast(Me.dgItems.ItemsSource, List(Of Global.Palladium.DAL.Asset))
 
