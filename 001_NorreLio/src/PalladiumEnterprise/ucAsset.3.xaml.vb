@@ -17,7 +17,7 @@ Partial Public Class ucAsset
     ''' Validates and saves the asset and its images. The first failed check throws, is reported,
     ''' and the function returns False without saving.
     ''' </summary>
-    Private Function IsAssetSaved() As Boolean
+    Friend Function IsAssetSaved() As Boolean
         Try
             ' ALWAYS PULL UP THE TAB LOCATION FOR FOCUS
             If txtCode.IsEnabled = True And txtCode.Text.Length = 0 Then

@@ -70,5 +70,106 @@ Partial Public Class ucAsset
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Shows a stored asset for editing: the fields IsAssetSaved writes back, its cost centre path,
+    ''' its images (tblAssetImg, the default first) and the code locked, as the list's Edit opens it.
+    ''' </summary>
+    Friend Sub LoadAsset(asset As DAL.Asset)
+        If dal Is Nothing Then dal = New DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+        blnLoading = True
+        txtCode.Text = asset.strAssetCode
+        txtDescription.Text = asset.strAssetDesc
+        LoadDropDownLists()
+        cboAssetTypes.SelectedValue = asset.strAssetTypeCode.Trim()
+        LoadDepreciationMethods(0)
+        CenterID = asset.uidCenterID
+        txtProject.Text = asset.strProjNumber
+        nudQuantity.Value = asset.decQuantity.GetValueOrDefault
+        dtpDeprecationFrom.EditValue = asset.dteDepreciateFrom
+        txtSerialNumber.Text = asset.strSerialNumber
+        txtTagNumber.Text = asset.strTagNumber
+        dtpDisposalDate.EditValue = asset.dteDisposalDate
+        txtDisposalNumber.Text = asset.strDisposalCode
+        nudDisposalAmount.Value = asset.decDisposalAmount.GetValueOrDefault
+        txtVendNumber.Text = asset.strVendNumber
+        dtpPurchaseDate.EditValue = asset.dtePurchaseDate
+        txtFinanceMethod.Text = asset.strFinanceMethod
+        nudIntRate.Value = asset.decIntRate.GetValueOrDefault
+        nudPeriod.Value = asset.intPeriod.GetValueOrDefault
+        txtAccountNumber.Text = asset.strAccNumber
+        txtCapexOrder.Text = asset.strCapexOrder
+        nudPurchasePrice.Value = asset.decPurchasePrice.GetValueOrDefault
+        nudResidualValue.Value = asset.decResidualValue.GetValueOrDefault
+        nudInsuredValue.Value = asset.decInsuredValue.GetValueOrDefault
+        nudSalvageValue.Value = asset.decSalvageValue.GetValueOrDefault
+        nudReplacementValue.Value = asset.decReplacementValue.GetValueOrDefault
+        nudDepreciableValue.Value = asset.decDepreciableValue.GetValueOrDefault
+        nudRevaluationValue.Value = asset.decRevaluationValue.GetValueOrDefault
+        txtField1.Text = asset.strField1
+        txtField2.Text = asset.strField2
+        txtField3.Text = asset.strField3
+        txtField4.Text = asset.strField4
+        txtField5.Text = asset.strField5
+        txtField6.Text = asset.strField6
+        txtField7.Text = asset.strField7
+        txtField8.Text = asset.strField8
+        txtField9.Text = asset.strField9
+        txtField10.Text = asset.strField10
+        txtField11.Text = asset.strField11
+        txtField12.Text = asset.strField12
+        txtNotes.Text = asset.strNotes
+        chkInactive.IsChecked = asset.bitInactive
+        chkSubAsset.IsChecked = asset.bitIsSubAsset
+        chkRevaluationValueStatus.IsChecked = asset.bitIsRevaluationValueActive
+        nudOpeningAccumulatedDepreciation1.Value = asset.decOpeningAccumulatedDepreciation1.GetValueOrDefault
+        nudOpeningAccumulatedDepreciation2.Value = asset.decOpeningAccumulatedDepreciation2.GetValueOrDefault
+        nudOpeningAccumulatedDepreciation3.Value = asset.decOpeningAccumulatedDepreciation3.GetValueOrDefault
+        nudOpeningAccumulatedDepreciation4.Value = asset.decOpeningAccumulatedDepreciation4.GetValueOrDefault
+        nudOpeningAccumulatedDepreciation5.Value = asset.decOpeningAccumulatedDepreciation5.GetValueOrDefault
+        txtBarcode.Text = asset.strBarCode
+        txtVendInvoiceNumber.Text = asset.strVendorInvoiceNumber
+        cboMethodOther1.SelectedValue = asset.strDepreciationCode1
+        cboMethodOther2.SelectedValue = asset.strDepreciationCode2
+        cboMethodOther3.SelectedValue = asset.strDepreciationCode3
+        cboMethodOther4.SelectedValue = asset.strDepreciationCode4
+        cboMethodOther5.SelectedValue = asset.strDepreciationCode5
+        If Not String.IsNullOrEmpty(asset.strVendNumber) Then
+            Dim vendor = dal.Vendors_Select(asset.strVendNumber)
+            If vendor IsNot Nothing Then txtVendDesc.Text = vendor.strVendDesc
+        End If
+        If cn.State <> ConnectionState.Open Then cn.Open()
+        If CenterID.HasValue Then
+            Dim cmdCenter As New SqlClient.SqlCommand("SELECT strLvl1, strLvl2, strLvl3, strLvl4, strLvl5 FROM tblCenters WHERE uidCenterID = @SQCenterID", cn)
+            cmdCenter.Parameters.AddWithValue("@SQCenterID", CenterID.Value)
+            Using rs = cmdCenter.ExecuteReader()
+                If rs.Read() Then
+                    Dim strCenter As String = CStr(rs(0))
+                    For i As Integer = 1 To 4
+                        If Not rs.IsDBNull(i) Then strCenter &= "\" & CStr(rs(i))
+                    Next
+                    txtCostCenters.Text = strCenter
+                End If
+            End Using
+        End If
+        imgNavigator.MultipleImageValue.Clear()
+        inventoryImagesListData.Clear()
+        Dim cmdImages As New SqlClient.SqlCommand("SELECT Image_ID, imgData, bitDefaultImage FROM tblAssetImg WHERE strAssetCode = @SQAssetCode ORDER BY bitDefaultImage DESC", cn)
+        cmdImages.Parameters.AddWithValue("@SQAssetCode", asset.strAssetCode)
+        Using rs = cmdImages.ExecuteReader()
+            While rs.Read()
+                Dim imgDetail As New ImageDataDetail
+                imgDetail.ImageID = CInt(rs(0))
+                imgDetail.ImageByte = CType(rs(1), Byte())
+                imgDetail.IsDefaultImage = CBool(rs(2))
+                imgDetail.TempImageID = imgDetail.ImageID
+                imgNavigator.MultipleImageValue.Add(imgDetail)
+                inventoryImagesListData.Add(imgDetail)
+            End While
+        End Using
+        imgNavigator.SetImages()
+        txtCode.IsEnabled = False
+        blnLoading = False
+    End Sub
+
 End Class
 End Namespace

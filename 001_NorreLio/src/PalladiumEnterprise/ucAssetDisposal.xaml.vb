@@ -187,7 +187,7 @@ Partial Public Class ucAssetDisposal
                         ' entered here.
                         .dtpDate.Value = Settings.mSysVariables.dteSessionDate
                         .Hide()
-                        .ShowDialoag()
+                        .ShowDialog()
                     End With
                 End If
             End If

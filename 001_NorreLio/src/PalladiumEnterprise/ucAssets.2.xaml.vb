@@ -262,22 +262,22 @@ Partial Public Class ucAssets
 
     End Function
 
-    Private Sub txtSearch_EditValueChanged(sender As Object, e As EditValueChangedEventArgs)
+    Private Sub txtSearch_EditValueChanged(sender As Object, e As EditValueChangedEventArgs) Handles txtSearch.EditValueChanged
         RefreshForm(False)
     End Sub
 
-    Private Sub btnSearch_Click(sender As Object, e As RoutedEventArgs)
+    Private Sub btnSearch_Click(sender As Object, e As RoutedEventArgs) Handles btnSearch.Click
         RefreshForm(False)
     End Sub
 
-    Private Sub btnInactive_Checked(sender As Object, e As RoutedEventArgs)
+    Private Sub btnInactive_Checked(sender As Object, e As RoutedEventArgs) Handles btnInactive.Checked
         ' Toggling the inactive filter drops any chosen run before reloading.
         cboDepreciationDate.SelectedIndex = 0
         RefreshForm(False)
     End Sub
 
 
-    Private Sub btnInactive_Unchecked(sender As Object, e As RoutedEventArgs)
+    Private Sub btnInactive_Unchecked(sender As Object, e As RoutedEventArgs) Handles btnInactive.Unchecked
         cboDepreciationDate.SelectedIndex = 0
         RefreshForm(False)
     End Sub
@@ -317,7 +317,7 @@ Partial Public Class ucAssets
 
     End Sub
 
-    Private Sub cboDepreciationDate_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub cboDepreciationDate_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cboDepreciationDate.SelectionChanged
 
         ' With no run chosen, all filtered assets are shown. With a run chosen, only active assets
         ' without a disposal date are shown.
@@ -336,7 +336,7 @@ Partial Public Class ucAssets
     ''' the checks every history row for the chosen date is audited and then deleted, whether or not
     ''' a journal was prepared.
     ''' </summary>
-    Private Sub btnDeleteAllDepreciation_Click(sender As Object, e As RoutedEventArgs)
+    Private Sub btnDeleteAllDepreciation_Click(sender As Object, e As RoutedEventArgs) Handles btnDeleteAllDepreciation.Click
 
         If cboDepreciationDate.Items.Count = 0 Then
             Return
@@ -486,7 +486,7 @@ Partial Public Class ucAssets
                 JournalEntry.Hide()
 
                 'Show journal entry to save to GL
-                JournalEntry.ShowDialoag()
+                JournalEntry.ShowDialog()
 
             End If
 

@@ -397,7 +397,7 @@ Public Class ucAssetsDisposal
                         Next
                         myJournal.dtpDate.Value = mSysVariables.dteSessionDate
                         myJournal.Hide()
-                        myJournal.ShowDialoag()
+                        myJournal.ShowDialog()
                     End If
                 End If
 
