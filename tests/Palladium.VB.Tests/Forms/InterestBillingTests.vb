@@ -76,7 +76,7 @@ Namespace Forms
                     frm.txtTaxCode.Text = "E"
                     DialogPlay.Play(Sub() frm.cmdRun.PerformClick(), Function(dlg) False)
                     ' 115.00 at 18 % for the 30 days past its due date: 115 × 0.18 × 30 / 365.
-                    Assert.Equal(1, item.ImageIndex)
+                    Assert.True(item.ImageIndex = 1, item.SubItems(4).Text)
                     strInvoice = item.SubItems(4).Text
                 End Using
                 mSystemVariables.MainForm = Nothing
