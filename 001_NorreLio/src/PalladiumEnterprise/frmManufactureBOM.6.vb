@@ -406,7 +406,7 @@ Partial Public Class frmManufactureBOM
 
             Using rdImg As SqlDataReader = cmdImg.ExecuteReader
                 While rdImg.Read
-                    Dim img As New NorreLio.Palladium.Entities.ImageDataDetail
+                    Dim img As New ImageDataDetail
 
                     ' The column positions 0, 2 and 3 depend on the column order of tblInvImg
                     ' under SELECT *. Adding or reordering table columns shifts them.

@@ -24,13 +24,13 @@ Partial Public Class frmManufactureJobs
 	Dim strManPromtekLoc As String = "" 'PAL-4764
 	Dim strCompCode As String = ""
 	Dim intRowId As Integer = 0 'PAL-5277
-	Dim listInvBinExt As List(Of Palladium.DAL.InvBinExt) = New List(Of Palladium.DAL.InvBinExt)()
-	Dim listInvBinExtTemp As List(Of Palladium.DAL.InvBinExt) = New List(Of Palladium.DAL.InvBinExt)()
-	Dim listInvBinExtRowId As List(Of Palladium.DAL.InvBinExt) = New List(Of Palladium.DAL.InvBinExt)() 'PAL-12400
+	Dim listInvBinExt As List(Of Global.Palladium.DAL.InvBinExt) = New List(Of Global.Palladium.DAL.InvBinExt)()
+	Dim listInvBinExtTemp As List(Of Global.Palladium.DAL.InvBinExt) = New List(Of Global.Palladium.DAL.InvBinExt)()
+	Dim listInvBinExtRowId As List(Of Global.Palladium.DAL.InvBinExt) = New List(Of Global.Palladium.DAL.InvBinExt)() 'PAL-12400
 	Dim intRowIdProduct As Integer = 0
-	Dim listInvBinExtProduct As List(Of Palladium.DAL.InvBinExt) = New List(Of Palladium.DAL.InvBinExt)()
-	Dim listInvBinExtTempProduct As List(Of Palladium.DAL.InvBinExt) = New List(Of Palladium.DAL.InvBinExt)()
-	Dim listInvBinExtRowIdProduct As List(Of Palladium.DAL.InvBinExt) = New List(Of Palladium.DAL.InvBinExt)()
+	Dim listInvBinExtProduct As List(Of Global.Palladium.DAL.InvBinExt) = New List(Of Global.Palladium.DAL.InvBinExt)()
+	Dim listInvBinExtTempProduct As List(Of Global.Palladium.DAL.InvBinExt) = New List(Of Global.Palladium.DAL.InvBinExt)()
+	Dim listInvBinExtRowIdProduct As List(Of Global.Palladium.DAL.InvBinExt) = New List(Of Global.Palladium.DAL.InvBinExt)()
 
 	Public Sub New()
 		InitializeComponent()
