@@ -427,6 +427,74 @@ Public Class frmWHPickTickets
         GetNextDocNumber = "TK-" & GetNextDocNumber & CStr(lngNextTKNumber)
 
     End Function
+    ''' <summary>
+    ''' Issues a pick ticket for each checked order: one, or with bitAPToMDaP one per location of
+    ''' the lines still to deliver. The header copies the order's; the numbers run on from
+    ''' tblLastIDs.lngTKNumber, all in one transaction.
+    ''' </summary>
+    Private Sub btnIssue_Click(sender As System.Object, e As System.EventArgs) Handles btnIssue.Click
+
+        If lvwSalesOrders.CheckedItems.Count = 0 Then Exit Sub
+        If blnNoPrompts = False AndAlso MessageBox.Show("Issue pick tickets for the selected documents?", Windows.Forms.Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+
+        Call SetAPToMDaP()
+
+        Dim sqlTrans As SqlTransaction = Nothing
+        Try
+
+            If Not mSystemVariables.cn.State = ConnectionState.Open Then mSystemVariables.cn.Open()
+            sqlTrans = mSystemVariables.cn.BeginTransaction
+
+            lngNextTKNumber = CLng(New SqlCommand("SELECT ISNULL(MAX(lngTKNumber), 0) FROM tblLastIDs", mSystemVariables.cn, sqlTrans).ExecuteScalar)
+
+            For Each litOrdDoc As ListViewItem In lvwSalesOrders.CheckedItems
+                Dim lstLocations As New List(Of String)
+                If blnAPToMDap = True Then
+                    Dim cmdLoc = New SqlCommand("SELECT DISTINCT ISNULL(strLocation,'') FROM tblOrderDocDT WHERE strOrdDocID = @SQSoNumber AND decQtyRemaining <> 0", mSystemVariables.cn, sqlTrans)
+                    cmdLoc.Parameters.AddWithValue("@SQSoNumber", litOrdDoc.Text)
+                    Using drlLoc As SqlDataReader = cmdLoc.ExecuteReader
+                        Do While drlLoc.Read()
+                            lstLocations.Add(CStr(drlLoc(0)))
+                        Loop
+                    End Using
+                Else
+                    lstLocations.Add("")
+                End If
+
+                For Each strLocation As String In lstLocations
+                    Dim strTicketNr As String = GetNextDocNumber(1)
+                    Dim comWriteHeader = New SqlCommand("INSERT INTO tblPickTickets (strPkTkDocID, dteJournalDate, bitPicked, strOrdDocID, bitCleared, bitDA, strCustName, strReference, dteRequired, strUserName, bitPrinted, intDocType, decTotal, bitStockTransferred, dteSystemDate) " & _
+                        "SELECT @SQTicketNumber, @SQDate, 0, strOrdDocID, 0, 0, strCustName, strReference, dteRequired, strUserName, 0, intDocType, decTotal, 0, GETDATE() FROM tblOrderDoc WHERE strOrdDocID = @SQSoNumber", mSystemVariables.cn, sqlTrans)
+                    comWriteHeader.Parameters.AddWithValue("@SQTicketNumber", strTicketNr)
+                    comWriteHeader.Parameters.AddWithValue("@SQDate", Today)
+                    comWriteHeader.Parameters.AddWithValue("@SQSoNumber", litOrdDoc.Text)
+                    comWriteHeader.ExecuteNonQuery()
+                    Call WriteDetailLine(litOrdDoc.Text, strTicketNr, sqlTrans, strLocation)
+                Next
+            Next
+
+            Dim comLastID = New SqlCommand("UPDATE tblLastIDs SET lngTKNumber = @SQNum", mSystemVariables.cn, sqlTrans)
+            comLastID.Parameters.AddWithValue("@SQNum", lngNextTKNumber)
+            comLastID.ExecuteNonQuery()
+
+            sqlTrans.Commit()
+
+        Catch ex As Exception
+            Try : If Not sqlTrans Is Nothing Then sqlTrans.Rollback()
+            Catch : End Try
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+            Exit Sub
+        Finally
+            Try
+                If Not mSystemVariables.cn.State = ConnectionState.Closed Then mSystemVariables.cn.Close()
+            Catch
+            End Try
+        End Try
+
+        mSystemVariables.MainForm.RefreshAllForms()
+        If mSysVariables.PL_VPNModeOn = True Then Call RefreshForm()
+
+    End Sub
     Private Sub SetAPToMDaP()
 
         Try
@@ -575,7 +643,7 @@ Public Class frmWHPickTickets
         "FROM tblPickTickets t1 " & _
         "LEFT JOIN tblPickTicketsDT t2 ON t1.strPkTkDocID = t2.strPkTkDocID " & _
         "WHERE (t1.strOrdDocID IN (SELECT * FROM fnSplitStringAsTable(@SQSelectedSO, ',')) AND (t2.strLocation LIKE @SQLocation) AND t2.strPartNumber in (" & vbCrLf & _
-        "                     select strPartNumber from tblOrderDocDT Where strOrdDocID In (select strOrdDocID from tblOrderDoc Where strOrdDocID in (SELECT * FROM fnSplitStringAsTable(@SQSelectedSO, ','))))))"
+        "                     select strPartNumber from tblOrderDocDT Where strOrdDocID In (select strOrdDocID from tblOrderDoc Where strOrdDocID in (SELECT * FROM fnSplitStringAsTable(@SQSelectedSO, ',')))))"
 
         Dim lstSelectedDocIds As New List(Of String)
         Dim strSelectedDocIds As String = ""

@@ -1335,7 +1335,7 @@ CREATE TABLE [dbo].[tblCustomers] (
     [strLinkedIn] nvarchar(100) NULL,
     [strField17] nvarchar(100) NULL,
     [strField18] nvarchar(100) NULL,
-    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [decCustTotal] decimal(19,4) NULL DEFAULT 0,
     [strEComPassword] nvarchar(255) NULL,
     [dteCreated] datetime NULL,
     [strGeoCord] nvarchar(255) NULL,
