@@ -3,12 +3,14 @@ Namespace NorreLio.PalladiumEnterprise
 ''' Data set of the fiscal budget income statement (arBudgetIncomeF): table tblBudget, one row per
 ''' revenue, returns, discount and cost-of-sales account that frmRptBudgetIncomeF fills by position:
 ''' this and last year's period actual and budget, year-to-date actual and budget, the account class
-''' and the group sequence the report groups on.
+''' and the group sequence the report groups on; tblSubAcctDetails holds the sub-account segments
+''' the segment filter chose (ucRptBudgetIncomeFSet), as in dsBalSheet.
 ''' </summary>
 Public Class dsBudgetIncomeF
     Inherits System.Data.DataSet
 
     Private ReadOnly _tblBudget As System.Data.DataTable
+    Private ReadOnly _tblSubAcctDetails As System.Data.DataTable
 
     Public Sub New()
         Me.DataSetName = "dsBudgetIncomeF"
@@ -31,11 +33,24 @@ Public Class dsBudgetIncomeF
             .Add("GroupSeq", GetType(Integer))
         End With
         Me.Tables.Add(_tblBudget)
+        _tblSubAcctDetails = New System.Data.DataTable("tblSubAcctDetails")
+        With _tblSubAcctDetails.Columns
+            .Add("SubAcctNumber", GetType(String))
+            .Add("Description", GetType(String))
+            .Add("SegmentID", GetType(Integer))
+        End With
+        Me.Tables.Add(_tblSubAcctDetails)
     End Sub
 
     Public ReadOnly Property tblBudget As System.Data.DataTable
         Get
             Return _tblBudget
+        End Get
+    End Property
+
+    Public ReadOnly Property tblSubAcctDetails As System.Data.DataTable
+        Get
+            Return _tblSubAcctDetails
         End Get
     End Property
 End Class
