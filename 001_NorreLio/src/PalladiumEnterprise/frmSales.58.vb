@@ -34,7 +34,7 @@ Partial Public Class frmSales
     ' Convert SO Document To Invoice
 
     'Credit Note Related Fields-----------------------------
-    Public GetLimitsPO As ClPOApprovers
+    Public GetLimitsPO As New ClPOApprovers
     Public frmPODocsApproval As FrmPODocsAwaitingApproval
     Dim strDeclineReasonCode As String
     Dim strDeclineReasonDesc As String

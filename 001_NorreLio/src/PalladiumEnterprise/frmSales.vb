@@ -345,9 +345,10 @@ Partial Public Class frmSales
     ''' <summary>
     ''' Runs before the form is shown. It picks the connection, sets the shared credit-note approval
     ''' switch, records the document type and, for sales orders only, checks how long ago the
-    ''' accounting sync last ran.
+    ''' accounting sync last ran. A module panel's Sales item opens it with no type: an invoice, as
+    ''' the landing page's Sales Invoices names it.
     ''' </summary>
-    Friend Sub New(SalesForm As SalesType, Optional blnAutoSO As Boolean = False, Optional blnInterestOrCyclicBilling As Boolean = False,
+    Friend Sub New(Optional SalesForm As SalesType = SalesType.Invoice, Optional blnAutoSO As Boolean = False, Optional blnInterestOrCyclicBilling As Boolean = False,
             Optional blnIsCreditRequestFromReceipt As Boolean = False, Optional customerName As String = "", Optional strConnectionString As String = "")
 
         ' A blank or whitespace-only strConnectionString falls back to the session's current
