@@ -499,6 +499,7 @@ GO
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitBank, bitDefBank, bitIsLinkedAccount, bitRecon) VALUES ('1000', 'Bank Account', 1, 1, 2, 'ZAR', 1, 1, 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAR, bitIsLinkedAccount) VALUES ('1100', 'Accounts Receivable', 1, 1, 3, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitInventory) VALUES ('1200', 'Inventory', 1, 1, 5, 'ZAR', 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkPrePay, bitIsLinkedAccount) VALUES ('1300', 'Vendor Prepayments', 1, 1, 9, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 9, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 13, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('2400', 'VAT Output', 2, 1, 15, 'ZAR');
@@ -506,6 +507,7 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkREarnings, bitIsLinkedAccount) VALUES ('3000', 'Retained Earnings', 3, 1, 27, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkCEarnings, bitIsLinkedAccount) VALUES ('3100', 'Current Earnings', 3, 1, 28, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('4000', 'Sales', 4, 1, 30, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkPurDisc, bitIsLinkedAccount) VALUES ('4100', 'Purchase Discounts', 4, 1, 32, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkSalesDisc, bitIsLinkedAccount) VALUES ('6100', 'Sales Discounts', 5, 1, 36, 'ZAR', 1, 1);
