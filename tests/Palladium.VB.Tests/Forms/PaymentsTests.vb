@@ -117,6 +117,36 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub ReversedPaymentLeavesTheInvoiceOwingAgain()
+            Dim strCompany As String = CreateSample()
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Dim frm As frmPayments = OpenPayments("Acme Supplies")
+                Try
+                    frm.nudPayAmt.Value = 230
+                    Edit(frm.flxPayments, 1, 11, "230")
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal({"0.00"}, Rows(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
+                    ' The reversal asks for its date (the payment's own) and posts the correcting journal.
+                    DialogPlay.Play(Sub() frm.btnReverse.PerformClick(),
+                                    Function(dlg)
+                                        If Not TypeOf dlg Is frmReversal Then Return False
+                                        dlg.DialogResult = DialogResult.OK
+                                        Return True
+                                    End Function)
+                Finally
+                    frm.Dispose()
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+
+            Assert.Equal({"230.00"}, Rows(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
+            Assert.Equal({"False"}, Rows(strCompany, "SELECT bitSettled FROM tblVendTrans WHERE lngVendTrID = 1"))
+            Assert.Empty(Rows(strCompany, "SELECT lngVendPayID FROM tblVendPay"))
+            Assert.Equal({"1000|0.00", "2000|0.00"}, Rows(strCompany, "SELECT intGLNumber, decBalance FROM tblAccounts WHERE intGLNumber IN ('1000', '2000') ORDER BY intGLNumber"))
+        End Sub
+
+        <Fact>
         Public Sub UnallocatedPaymentIsRefusedAndWhatIsLeftRecordsAsAPrepaymentThatSettlesTheInvoice()
             Dim strCompany As String = CreateSample()
             Using main As New frmMain
