@@ -740,6 +740,8 @@ namespace Palladium.DAL {
                                     // bitPickingBin must never be NULL, because its empty-string
                                     // form fails in Convert.ToBoolean.
                                     invDocDTBin.bitPickingBin = Convert.ToBoolean(dr.GetValue(dr.GetOrdinal("bitPickingBin")).ToString());
+                                    invDocDTBin.strPartNumber = Convert.ToString(dr.GetValue(dr.GetOrdinal("strPartNumber")));
+                                    invDocDTBin.strLocName = Convert.ToString(dr.GetValue(dr.GetOrdinal("strLocation")));
                                     invDocDTBinList.Add(invDocDTBin);
                                 }
                             }

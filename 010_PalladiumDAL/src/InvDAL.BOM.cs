@@ -251,5 +251,8 @@ namespace Palladium.DAL
 
         /// <summary>The line's item on a supplier invoice's bin line.</summary>
         public string strPartNumber { get; set; }
+
+        /// <summary>The location of the pick ticket line the bin belongs to (the job close matches a line's bins by item and location).</summary>
+        public string strLocName { get; set; }
     }
 }

@@ -142,7 +142,7 @@ Partial Public Class frmManufactureJobClose
                                                 changeTempLotNUmberPart = clInvLotNumber.GetNumberPartFromCreatedLotNumber(lstAssignedSerialNumber.Item(s - 1).SerialNumber, lotNumberFormat)
                                                 changeTempLotNUmberPart += 1
                                             End If
-                                            lstAssignedSerialNumber.Item(s).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(lotNumberFormat, changeTempLotNUmberPart, Nothing)
+                                            lstAssignedSerialNumber.Item(s).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(lotNumberFormat, changeTempLotNUmberPart)
                                         Next
                                     End If
                                 End If

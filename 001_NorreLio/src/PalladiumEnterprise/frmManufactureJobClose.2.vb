@@ -309,11 +309,11 @@ Partial Public Class frmManufactureJobClose
     End Sub
 
     Private Sub Panel_DragDrop(sender As Object, e As DragEventArgs) Handles Panel1.DragDrop, Panel2.DragDrop
-        FileDragDrop(sender, e, strTempGuid, btnFiles)
+        clCommonFunctions.FileDragDrop(sender, e, strTempGuid, btnFiles)
     End Sub
 
     Private Sub Panel_DragEnter(sender As Object, e As DragEventArgs) Handles Panel1.DragEnter, Panel2.DragEnter
-        FileDragEnter(sender, e)
+        clCommonFunctions.FileDragEnter(sender, e)
     End Sub
 
     Private Sub flxBOM_AfterEdit(sender As Object, e As RowColEventArgs) Handles flxBOM.AfterEdit

@@ -39,7 +39,7 @@ Partial Public Class frmManufactureJobClose
 
                     ' Bin issues are matched to this grid row by its row index. The close-log step
                     ' below matches them through the row number held in column 17.
-                    Dim lstInvBinExt = listInvBinExtRowId.Where(Function(x) x.intLineNo = i).ToList
+                    Dim lstInvBinExt = listInvBinExtRowId.Where(Function(x) x.intRowId = i).ToList
                     If lstInvBinExt IsNot Nothing Then
                         For Each entry As InvBinExt In lstInvBinExt
                             If entry.decIssueQty > 0 Then
@@ -349,7 +349,7 @@ Partial Public Class frmManufactureJobClose
                     ' Bin rows are looked up by the row number in column 17 but saved under the
                     ' grid row index i.
                     Dim nIntRow As Integer = CInt(flxBOM(i, 17))
-                    Dim lstInvBinExt = listInvBinExtRowId.Where(Function(x) x.intLineNo = nIntRow).ToList
+                    Dim lstInvBinExt = listInvBinExtRowId.Where(Function(x) x.intRowId = nIntRow).ToList
                     If lstInvBinExt IsNot Nothing Then
                         For Each tInvBinEntry As InvBinExt In lstInvBinExt
                             If tInvBinEntry.decIssueQty > 0 Then

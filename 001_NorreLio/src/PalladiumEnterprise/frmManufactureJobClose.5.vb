@@ -119,7 +119,7 @@ Partial Public Class frmManufactureJobClose
 
                 ' Only the bin lines recorded for this BOM row are passed on and used for
                 ' prefilling.
-                Dim listInvBinExt = listInvBinExtRowId.Where(Function(n) n.lngRowId = Row).ToList()
+                Dim listInvBinExt = listInvBinExtRowId.Where(Function(n) n.intRowId = Row).ToList()
 
                 'Call serial number screen
                 Dim frm As New frmSerialNumbers(False, CType(txtJobNumber.Text, String), Row, flxBOM(Row, 1), flxBOM(Row, 3), decQuantity, intSerialMin, intSerialMax, intSerialFormat, bitAssignFIFO, intSerialType, bitTrackExpiryDate, intExpiryAuth, frmSerialNumbers.TranType.InvManufactureAssembly, "", "", DimCode, IsChecked, True, False, False, False, _

@@ -35,7 +35,7 @@ Partial Public Class frmManufactureJobClose
                     getAllBinItems(flxBOM(RowIndex, 1), flxBOM(RowIndex, 3), RowIndex)
                     ' The part changed, so bin allocations made for this row index no longer apply
                     ' and are discarded along with its serials.
-                    listInvBinExtRowId.RemoveAll(Function(objInvBinExt) objInvBinExt.RowId = RowIndex)
+                    listInvBinExtRowId.RemoveAll(Function(objInvBinExt) objInvBinExt.intRowId = RowIndex)
                     flxBOM.Rows(RowIndex).UserData = Nothing
                 Catch ex As Exception
                     Throw ex

@@ -273,35 +273,35 @@ Partial Public Class frmManufactureJobClose
           intIndex = listInvBinExt.FindIndex(Function(f) _
                       f.strLocName = strItemLocation _
               And     f.strPartNumber = strPartNumber _
-              And     f.bitBin = True _
-              And     f.decQty >= decQty)
+              And     f.bitStockingBin = True _
+              And     f.decAvail >= decQty)
           If intIndex < 0 Then
             intIndex = listInvBinExt.FindIndex(Function(f) _
                         f.strPartNumber = strPartNumber _
                 And     f.strLocName = strItemLocation _
                 And     f.bitProductionBin = True _
-                And     f.decQty >= decQty)
+                And     f.decAvail >= decQty)
           End If
           If intIndex < 0 Then
             intIndex = listInvBinExt.FindIndex(Function(f) _
                         f.strPartNumber = strPartNumber _
                 And     f.strLocName = strItemLocation _
-                And     f.bitReceptionBin = True _
-                And     f.decQty >= decQty)
+                And     f.bitReceivingBin = True _
+                And     f.decAvail >= decQty)
           End If
           If intIndex < 0 Then
             intIndex = listInvBinExt.FindIndex(Function(f) _
                         f.strPartNumber = strPartNumber _
                 And     f.strLocName = strItemLocation _
-                And     f.bitDefaultBin = True _
-                And     f.decQty >= decQty)
+                And     f.bitDefault = True _
+                And     f.decAvail >= decQty)
           End If
         Else
           ' Without bin rules, any bin for the part and location with enough quantity is taken.
           intIndex = listInvBinExt.FindIndex(Function(f) _
                       f.strPartNumber = strPartNumber _
               And     f.strLocName = strItemLocation _
-              And     f.decQty >= decQty)
+              And     f.decAvail >= decQty)
         End If
 
         If intIndex > -1 Then
@@ -321,34 +321,34 @@ Partial Public Class frmManufactureJobClose
             intIndex = listInvBinExt.FindIndex(Function(f) _
                         f.strLocName = strItemLocation _
                 And     f.strPartNumber = strPartNumber _
-                And     f.bitBin = True _
-                And     f.decQty >= decQty)
+                And     f.bitStockingBin = True _
+                And     f.decAvail >= decQty)
             If intIndex < 0 Then
               intIndex = listInvBinExt.FindIndex(Function(f) _
                           f.strPartNumber = strPartNumber _
                   And     f.strLocName = strItemLocation _
                   And     f.bitProductionBin = True _
-                  And     f.decQty >= decQty)
+                  And     f.decAvail >= decQty)
             End If
             If intIndex < 0 Then
               intIndex = listInvBinExt.FindIndex(Function(f) _
                           f.strPartNumber = strPartNumber _
                   And     f.strLocName = strItemLocation _
-                  And     f.bitReceptionBin = True _
-                  And     f.decQty >= decQty)
+                  And     f.bitReceivingBin = True _
+                  And     f.decAvail >= decQty)
             End If
             If intIndex < 0 Then
               intIndex = listInvBinExt.FindIndex(Function(f) _
                           f.strPartNumber = strPartNumber _
                   And     f.strLocName = strItemLocation _
-                  And     f.bitDefaultBin = True _
-                  And     f.decQty >= decQty)
+                  And     f.bitDefault = True _
+                  And     f.decAvail >= decQty)
             End If
           Else
             intIndex = listInvBinExt.FindIndex(Function(f) _
                         f.strPartNumber = strPartNumber _
                 And     f.strLocName = strItemLocation _
-                And     f.decQty >= decQty)
+                And     f.decAvail >= decQty)
           End If
 
           If intIndex > -1 Then
@@ -373,34 +373,34 @@ Partial Public Class frmManufactureJobClose
               intIndex = listInvBinExt.FindIndex(Function(f) _
                           f.strLocName = strItemLocation _
                   And     f.strPartNumber = strPartNumber _
-                  And     f.bitBin = True _
-                  And     f.decQty >= decQty)
+                  And     f.bitStockingBin = True _
+                  And     f.decAvail >= decQty)
               If intIndex < 0 Then
                 intIndex = listInvBinExt.FindIndex(Function(f) _
                             f.strPartNumber = strPartNumber _
                     And     f.strLocName = strItemLocation _
                     And     f.bitProductionBin = True _
-                    And     f.decQty >= decQty)
+                    And     f.decAvail >= decQty)
               End If
               If intIndex < 0 Then
                 intIndex = listInvBinExt.FindIndex(Function(f) _
                             f.strPartNumber = strPartNumber _
                     And     f.strLocName = strItemLocation _
-                    And     f.bitReceptionBin = True _
-                    And     f.decQty >= decQty)
+                    And     f.bitReceivingBin = True _
+                    And     f.decAvail >= decQty)
               End If
               If intIndex < 0 Then
                 intIndex = listInvBinExt.FindIndex(Function(f) _
                             f.strPartNumber = strPartNumber _
                     And     f.strLocName = strItemLocation _
-                    And     f.bitDefaultBin = True _
-                    And     f.decQty >= decQty)
+                    And     f.bitDefault = True _
+                    And     f.decAvail >= decQty)
               End If
             Else
               intIndex = listInvBinExt.FindIndex(Function(f) _
                           f.strPartNumber = strPartNumber _
                   And     f.strLocName = strItemLocation _
-                  And     f.decQty >= decQty)
+                  And     f.decAvail >= decQty)
             End If
             If intIndex > -1 Then
               flxBOM(row, 21) = listInvBinExt(intIndex).strBinCode

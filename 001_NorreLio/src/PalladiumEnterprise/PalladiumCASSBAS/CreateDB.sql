@@ -14055,8 +14055,9 @@ CREATE PROCEDURE [dbo].[prPickTicketsDTBin_List]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT d.[lngId], d.[strPkTkDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[bitPickingBin], 0) AS [bitPickingBin]
+    SELECT d.[lngId], d.[strPkTkDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[bitPickingBin], 0) AS [bitPickingBin], l.[strPartNumber], l.[strLocation]
     FROM [dbo].[tblPickTicketsDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    LEFT JOIN [dbo].[tblPickTicketsDT] l ON l.[strPkTkDocID] = d.[strPkTkDocID] AND l.[intLineNo] = d.[intLineNo]
     WHERE d.[strPkTkDocID] = @SQstrPkTkDocID
     ORDER BY d.[intLineNo], b.[strBinCode];
 END
