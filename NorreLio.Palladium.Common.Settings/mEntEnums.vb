@@ -124,25 +124,29 @@ Public Module mEntEnums
         TwoSegment = 4
     End Enum
 
+    ''' <summary>
+    ''' tblManJob.intType: the job close writes 1 when it closes a job and 2 when it part-closes it,
+    ''' refuses one already at 1, and the production schedule reads 3 as work in progress.
+    ''' </summary>
     Public Enum PL_JobCloseType
         Open = 0
         eOpen = 0
         pljOpen = 0
-        WIP = 1
-        eWIP = 1
-        WorkInProgress = 1
-        Operation = 1
-        pljPartiallyComplete = 1
+        WIP = 3
+        eWIP = 3
+        WorkInProgress = 3
+        Operation = 3
+        pljPartiallyComplete = 3
         PartClosed = 2
         ePartClosed = 2
         pljPartClosed = 2
         PartClose = 2
         PartCloseQty = 2
-        Closed = 3
-        eComplete = 3
-        pljClosed = 3
-        CloseDoc = 3
-        lngIndividual = 3
+        Closed = 1
+        eComplete = 1
+        pljClosed = 1
+        CloseDoc = 1
+        lngIndividual = 1
         Removed = 4
         pljRemoved = 4
         JC_Cancelled = 4
