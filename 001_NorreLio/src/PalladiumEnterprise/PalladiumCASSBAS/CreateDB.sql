@@ -3341,10 +3341,10 @@ CREATE TABLE [dbo].[tblContainers] (
     [decVolD] decimal(19,4) NULL DEFAULT 0,
     [decCuVol] decimal(19,4) NULL DEFAULT 0,
     [decWeight] decimal(19,4) NULL DEFAULT 0,
-    [bitCustMultiple] AS (CAST(0 AS bit)),
-    [strDelVehicleCode] AS (CAST(NULL AS nvarchar(100))),
-    [strDelDriverCode] AS (CAST(NULL AS nvarchar(100))),
-    [strDelRouteCode] AS (CAST(NULL AS nvarchar(100)))
+    [bitCustMultiple] bit NULL DEFAULT 0,
+    [strDelVehicleCode] nvarchar(100) NULL,
+    [strDelDriverCode] nvarchar(100) NULL,
+    [strDelRouteCode] nvarchar(100) NULL
 )
 GO
 
@@ -3356,7 +3356,8 @@ CREATE TABLE [dbo].[tblContainersDT] (
     [decVolH] decimal(19,4) NULL DEFAULT 0,
     [decVolD] decimal(19,4) NULL DEFAULT 0,
     [decCuVol] decimal(19,4) NULL DEFAULT 0,
-    [decWeight] decimal(19,4) NULL DEFAULT 0
+    [decWeight] decimal(19,4) NULL DEFAULT 0,
+    [intCustomerCtr] int NULL
 )
 GO
 
