@@ -11,7 +11,7 @@ Partial Public Class frmWHShipments
         Try
             ' Each activation refreshes the paperclip icon, because attachments may have been
             ' added while another window had focus.
-            General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
             InteropHelper.LogError(ex)
         End Try
@@ -242,7 +242,7 @@ Partial Public Class frmWHShipments
         ClearForm(False)
         ' The paperclip icon is refreshed for whichever key is current, including when the clear
         ' was declined.
-        General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
     End Sub
 
     Private Sub populateFactor()
