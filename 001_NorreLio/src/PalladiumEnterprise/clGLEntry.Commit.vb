@@ -7,9 +7,10 @@ Partial Friend Class clGLEntry
 
     ''' <summary>
     ''' Posts the entry on the caller's transaction: the journal header (tblJournal), its lines
-    ''' (tblJournalEnt, debits positive and credits negative in decAmount), each account's balance
-    ''' moved by the line's effect on its normal side (foreign balance too where the account keeps a
-    ''' foreign currency) and the linked current earnings account by the revenue/expense effect; then
+    ''' (tblJournalEnt, decAmount signed by the account's normal side, as the ledger reports read
+    ''' it), each account's balance moved by the line's effect on its normal side (foreign balance too
+    ''' where the account keeps a foreign currency) and the linked current earnings account by the
+    ''' revenue/expense effect; then
     ''' the ledger must still balance. BankRecon records the lines on reconciled accounts in
     ''' tblBankRecTrans for the bank reconciliation (the bank forms pass True). The other three
     ''' arguments are passed by the callers (mostly False, False, 0); nothing in the code shows what
@@ -70,8 +71,8 @@ Partial Friend Class clGLEntry
         For Each entry As cJournalEntry In oJournalEntries
             If entry.AmountHome = 0 And entry.AmountForeign = 0 Then Continue For
             LineNumber += 1
-            Dim Signed As Decimal = If(entry.AmountIsCredit, -entry.AmountHome, entry.AmountHome)
-            Dim SignedF As Decimal = If(entry.AmountIsCredit, -entry.AmountForeign, entry.AmountForeign)
+            Dim Signed As Decimal = entry.m_EffectiveAmount()
+            Dim SignedF As Decimal = entry.m_EffectiveAmountForeign()
             cmdLine.Parameters.Clear()
             cmdLine.Parameters.AddWithValue("@SQJourID", JournalNumber)
             cmdLine.Parameters.AddWithValue("@SQLine", LineNumber)

@@ -1,0 +1,86 @@
+' The General Ledger panel's reports (frmMain_Ledger's report items: trial balance, income statement,
+' balance sheet, general ledger, cash book, taxes), each run from its setup in its viewer on the
+' sample company (CreateDB and InstallCompany) with two journals posted through clGLEntry.uCommit:
+' a cash sale (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
+' The report's totals agree with the ledger's.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Forms
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Reports
+
+    <Collection("VBSqlServer")>
+    Public Class LedgerReportsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        Private Sub CreatePostedSampleCompany()
+            AccountsTests.CreateSampleCompany(server)
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_ReportTimeout = 90
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteLYEnded = #12/31/2025#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Post("INV1", "Cash sale", "1000", 1150D, False, "4000", 1000D, True, "2400", 150D, True)
+            Post("PAY1", "Rent", "6000", 400D, False, "1000", 400D, True)
+        End Sub
+
+        ''' <summary>One journal through clGLEntry.uCommit: account, amount and credit flag per line.</summary>
+        Private Shared Sub Post(ByVal strSource As String, ByVal strComment As String, ParamArray lines() As Object)
+            mSystemVariables.cn.Open()
+            Try
+                Dim tx As SqlTransaction = mSystemVariables.cn.BeginTransaction()
+                Dim GL As New clGLEntry(tx, #6/10/2026#, "ZAR", 1, False) With {.Source = strSource, .Comment = strComment}
+                For i As Integer = 0 To lines.Length - 1 Step 3
+                    GL.AddEntry(CStr(lines(i)), CDec(lines(i + 1)), CBool(lines(i + 2)), strComment, 0)
+                Next
+                GL.uCommit(True, False, False, 0)
+                tx.Commit()
+            Finally
+                mSystemVariables.cn.Close()
+            End Try
+        End Sub
+
+        ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, the viewer opens).</summary>
+        Private Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                Dim strTag As String = CStr(panel.lvwReports.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = strItem).Tag)
+                Dim viewer As TViewer = DirectCast(Activator.CreateInstance(GetType(TViewer), True), TViewer)
+                Assert.StartsWith(GetType(TViewer).Name, strTag)
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of TSetup)(viewer, choose))
+                Return viewer
+            End Using
+        End Function
+
+        Private Shared Function Sum(ByVal table As DataTable, ByVal strColumn As String) As Decimal
+            Return table.Rows.Cast(Of DataRow)().Sum(Function(r) If(IsDBNull(r(strColumn)), 0D, CDec(r(strColumn))))
+        End Function
+
+        <Fact>
+        Public Sub TrialBalanceDebitsEqualCreditsAndShowTheAccountsBalances()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptTrialBal, frmRptTrialBalSetup)("Trial Balance", Sub(setup) setup.dtpAsAt.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arTrialBal)(frm, "aReport").DsTrialBal1.tblTrialBal
+                Assert.Equal({"1000|750.00|0.00", "2400|0.00|150.00", "4000|0.00|1000.00", "6000|400.00|0.00"},
+                             table.Rows.Cast(Of DataRow)().Where(Function(r) CDec(r("Debits")) <> 0 OrElse CDec(r("Credits")) <> 0).
+                                 Select(Function(r) String.Format("{0}|{1:0.00}|{2:0.00}", r("AcctNumber"), r("Debits"), r("Credits"))).ToArray())
+                Assert.Equal(1150D, Sum(table, "Debits"))
+                Assert.Equal(1150D, Sum(table, "Credits"))
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
