@@ -68,6 +68,72 @@ Namespace Reports
             Return table.Rows.Cast(Of DataRow)().Sum(Function(r) If(IsDBNull(r(strColumn)), 0D, CDec(r(strColumn))))
         End Function
 
+        Private Shared Function Rows(ByVal table As DataTable, ByVal strFormat As String, ParamArray strColumns() As String) As String()
+            Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Format(strFormat, strColumns.Select(Function(c) r(c)).ToArray())).ToArray()
+        End Function
+
+        Private Shared Function LedgerBalance(ByVal strGLNumber As String) As Decimal
+            mSystemVariables.cn.Open()
+            Try
+                Using cmd As New SqlCommand("SELECT decBalance FROM tblAccounts WHERE intGLNumber = @SQGL", mSystemVariables.cn)
+                    cmd.Parameters.AddWithValue("@SQGL", strGLNumber)
+                    Return CDec(cmd.ExecuteScalar())
+                End Using
+            Finally
+                mSystemVariables.cn.Close()
+            End Try
+        End Function
+
+        <Fact>
+        Public Sub IncomeStatementNetsToTheCurrentEarnings()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptIncome, frmRptIncomeSetup)("Income Statement", Sub(setup) setup.dtpFinish.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arIncome)(frm, "aReport").DsBalSheet1.tblBalSheet
+                Assert.Equal({"4000|1000.00", "6000|400.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
+                Assert.Equal(LedgerBalance("3100"), Sum(table.Select("Type = 4").CopyToDataTable(), "Balance") - Sum(table.Select("Type = 5").CopyToDataTable(), "Balance"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub BalanceSheetShowsTheBalancesAsAtItsDate()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptBalSheet, frmRptBalSheetSetup)("Balance Sheet", Sub(setup) setup.dtpAsAt.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arBalSheet)(frm, "aReport").DsBalSheet1.tblBalSheet
+                Assert.Equal({"1000|750.00", "2400|150.00", "3100|600.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub GeneralLedgerListsTheAccountsJournalLines()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptGeneral, frmRptGeneralSetup)("General Ledger",
+                Sub(setup)
+                    setup.dtpStart.Value = #1/1/2026#
+                    setup.dtpFinish.Value = #6/30/2026#
+                End Sub)
+                Dim table As DataTable = ReportSetupRun.Field(Of arGeneral)(frm, "aReport").DsGeneral1.tblGeneral
+                Assert.Equal({"1000|INV1|1150.00|0.00", "2400|INV1|0.00|150.00", "4000|INV1|0.00|1000.00", "1000|PAY1|0.00|400.00", "6000|PAY1|400.00|0.00"},
+                             Rows(table.Select("Journal > 0").CopyToDataTable(), "{0}|{1}|{2:0.00}|{3:0.00}", "Account", "Source", "Debits", "Credits"))
+                Assert.Equal(Sum(table, "Debits"), Sum(table, "Credits"))
+                Assert.Equal(LedgerBalance("1000"), Sum(table.Select("Account = '1000'").CopyToDataTable(), "Amount"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub CashBookShowsTheBanksReceiptsAndPayments()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptCashBook, frmRptCashBookSetup)("Cash Book",
+                Sub(setup)
+                    setup.dtpStart.Value = #1/1/2026#
+                    setup.dtpFinish.Value = #6/30/2026#
+                    setup.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "1000").Selected = True
+                End Sub)
+                Dim table As DataTable = ReportSetupRun.Field(Of arCashBook)(frm, "aReport").DsCashBook1.tblCashBook
+                Assert.Equal({"BalanceForward|0.00", "Payments|-400.00", "Receipts|1150.00"}, Rows(table, "{0}|{1:0.00}", "DebitCredit", "Amount"))
+                Assert.Equal(LedgerBalance("1000"), Sum(table, "Amount"))
+            End Using
+        End Sub
+
         <Fact>
         Public Sub TrialBalanceDebitsEqualCreditsAndShowTheAccountsBalances()
             CreatePostedSampleCompany()
