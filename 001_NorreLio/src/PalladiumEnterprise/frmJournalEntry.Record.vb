@@ -177,7 +177,8 @@ Partial Public Class frmJournalEntry
 
     ''' <summary>
     ''' Records the entry in one transaction under the next journal number (tblLastIDs.lngJENumber):
-    ''' each GL line's account takes its debit or credit, its contra account (column 13) the other
+    ''' each GL line's account takes its debit or credit (a vendor's or customer's line the payables
+    ''' or receivables account, and stands as its open item), its contra account (column 13) the other
     ''' side (the amount before tax when the line has a tax code, the tax on the tax code's linked
     ''' account), in one journal through clGLEntry.uCommit, which refuses an entry whose debits and
     ''' credits differ; the document is kept in tblJournalEntryDoc/DT as LoadDocument reads it.
@@ -207,6 +208,7 @@ Partial Public Class frmJournalEntry
                 cmdLastID.ExecuteNonQuery()
             End If
 
+            Dim la As New clLinkedAccounts(dtpDate.Value, tr)
             Dim gl As New clGLEntry(tr, dtpDate.Value, cboCurrencyCodes.Text, decRate, True)
             gl.CallingModule = clGLEntry.JournalModule.aecjm_GeneralJournal
             gl.BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Misc
@@ -224,7 +226,10 @@ Partial Public Class frmJournalEntry
             Dim intLine As Integer = 0
             For i As Integer = 1 To flxEntries.Rows.Count - 1
                 If String.IsNullOrWhiteSpace(CStr(flxEntries(i, 2))) Then Continue For
-                If Not CStr(flxEntries(i, 1)).Contains("GL") Then Throw New InvalidUserOperationException("Line " & i & ": only General Ledger lines can be recorded here.")
+                Dim strModule As String = CStr(flxEntries(i, 1))
+                If Not strModule.Contains("GL") AndAlso flxEntries.Rows(i).UserData IsNot Nothing AndAlso CType(flxEntries.Rows(i).UserData, clJEApplied).Count > 0 Then
+                    Throw New InvalidUserOperationException("Line " & i & ": applying a journal line to documents is not available; record it unapplied.")
+                End If
                 Dim decDebit As Decimal = CDec(flxEntries(i, 8))
                 Dim decCredit As Decimal = CDec(flxEntries(i, 9))
                 If decDebit = 0 AndAlso decCredit = 0 Then Continue For
@@ -234,7 +239,14 @@ Partial Public Class frmJournalEntry
                 Dim blnVerified As Boolean = CBool(If(flxEntries(i, 27), False))
                 Dim strFormula As String = If(CStr(flxEntries(i, 7)), "")
                 Dim strAcct As String = CStr(flxEntries(i, 2))
-                gl.AddEntry(GetAccountNumber(strAcct), Math.Round(decAmount * decRate, 2), blnCredit, strComment, GetDepartmentNumber(strAcct), If(blnForeign, decAmount, 0D), "", False, "", 0, False, blnVerified, strFormula)
+                If strModule.Contains("GL") Then
+                    gl.AddEntry(GetAccountNumber(strAcct), Math.Round(decAmount * decRate, 2), blnCredit, strComment, GetDepartmentNumber(strAcct), If(blnForeign, decAmount, 0D), "", False, "", 0, False, blnVerified, strFormula)
+                Else
+                    ' A vendor's or customer's line posts to the payables or receivables control
+                    ' account and stands as the account's open item under this entry's number.
+                    gl.AddEntry(If(strModule = "AP", la.AP, la.AR), Math.Round(decAmount * decRate, 2), blnCredit, strComment, 0, If(blnForeign, decAmount, 0D), "", False, "", 0, False, blnVerified, strFormula)
+                    SaveOpenItem(tr, strModule = "AP", strAcct, strDocNumber, If(blnCredit = (strModule = "AP"), 1D, -1D) * decAmount, decRate, blnForeign)
+                End If
                 Dim strContra As String = CStr(flxEntries(i, 13))
                 Dim blnTaxed As Boolean = Not String.IsNullOrEmpty(CStr(flxEntries(i, 14))) AndAlso TypeOf flxEntries(i, 18) Is clTaxLine
                 If Not String.IsNullOrWhiteSpace(strContra) Then
@@ -250,9 +262,9 @@ Partial Public Class frmJournalEntry
                 cmdLine.Parameters.Clear()
                 cmdLine.Parameters.AddWithValue("@SQDocID", strDocNumber)
                 cmdLine.Parameters.AddWithValue("@SQLine", intLine)
-                cmdLine.Parameters.AddWithValue("@SQModule", 0)
-                cmdLine.Parameters.AddWithValue("@SQAcct", GetAccountNumber(strAcct))
-                cmdLine.Parameters.AddWithValue("@SQDept", If(GetDepartmentNumber(strAcct) = 0, DBNull.Value, CObj(GetDepartmentNumber(strAcct))))
+                cmdLine.Parameters.AddWithValue("@SQModule", If(strModule = "AP", 1, If(strModule = "AR", 2, 0)))
+                cmdLine.Parameters.AddWithValue("@SQAcct", If(strModule.Contains("GL"), GetAccountNumber(strAcct), strAcct))
+                cmdLine.Parameters.AddWithValue("@SQDept", If(strModule.Contains("GL") AndAlso GetDepartmentNumber(strAcct) <> 0, CObj(GetDepartmentNumber(strAcct)), DBNull.Value))
                 cmdLine.Parameters.AddWithValue("@SQDesc", If(CStr(flxEntries(i, 3)), ""))
                 cmdLine.Parameters.AddWithValue("@SQRef", If(CStr(flxEntries(i, 4)), ""))
                 cmdLine.Parameters.AddWithValue("@SQComment", strComment)
@@ -311,6 +323,43 @@ Partial Public Class frmJournalEntry
         Finally
             cn.Close()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A vendor's (blnVendor) or customer's open item from a journal line, as the form's
+    ''' adjustment reads it back (tblVendTrans/tblCustTrans under strJEDocID, its amount in the
+    ''' detail table, type Journal), and the account's balance due moved by it; decAmount is signed
+    ''' as the balance moves (a vendor's credit, a customer's debit, raise it).
+    ''' </summary>
+    Private Sub SaveOpenItem(ByVal tr As SqlTransaction, ByVal blnVendor As Boolean, ByVal strName As String, ByVal strDocNumber As String, ByVal decAmount As Decimal, ByVal decRate As Decimal, ByVal blnForeign As Boolean)
+        Dim strP As String = If(blnVendor, "Vend", "Cust")
+        Dim decHome As Decimal = Math.Round(decAmount * decRate, 2)
+        Dim decForeign As Decimal = If(blnForeign, decAmount, 0D)
+        Dim lngTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lng" & strP & "TrID), 0) + 1 FROM tbl" & strP & "Trans", cn, tr).ExecuteScalar())
+        Dim cmd As New SqlCommand("INSERT INTO tbl" & strP & "Trans (lng" & strP & "TrID, str" & strP & "Name, dteSystemDate, dteJournalDate, strUserName, " & If(blnVendor, "strInvPDocID", "strInvDocID") & ", intTransType, decInvAmount, decInvAmountF, strCurrency, bitIsForeign, decExchange, bitDocReRated, decReRateCumltveValue, bitSettled, decDiscAvail, decDiscAvailF, dteDueDate, strJEDocID) " &
+                                  "VALUES (@SQID, @SQName, GETDATE(), @SQDate, @SQUser, @SQDocID, 0, @SQAmount, @SQAmountF, @SQCurrency, @SQForeign, @SQRate, 0, 0, 0, 0, 0, @SQDate, @SQDocID)", cn, tr)
+        cmd.Parameters.AddWithValue("@SQID", lngTrID)
+        cmd.Parameters.AddWithValue("@SQName", strName)
+        cmd.Parameters.AddWithValue("@SQDate", dtpDate.Value.Date)
+        cmd.Parameters.AddWithValue("@SQUser", mSystemVariables.PL_oCurrentUser.UserName)
+        cmd.Parameters.AddWithValue("@SQDocID", strDocNumber)
+        cmd.Parameters.AddWithValue("@SQAmount", decHome)
+        cmd.Parameters.AddWithValue("@SQAmountF", decForeign)
+        cmd.Parameters.AddWithValue("@SQCurrency", If(blnForeign, cboCurrencyCodes.Text, PL_HomeCurrencyCode))
+        cmd.Parameters.AddWithValue("@SQForeign", blnForeign)
+        cmd.Parameters.AddWithValue("@SQRate", decRate)
+        cmd.ExecuteNonQuery()
+        cmd = New SqlCommand("INSERT INTO tbl" & strP & "TransDT (lng" & strP & "TrID, decAmount, decAmountF, dteJournalDate, intTransType, bitReversed, bitIsForeign) VALUES (@SQID, @SQAmount, @SQAmountF, @SQDate, 0, 0, @SQForeign)", cn, tr)
+        cmd.Parameters.AddWithValue("@SQID", lngTrID)
+        cmd.Parameters.AddWithValue("@SQAmount", decHome)
+        cmd.Parameters.AddWithValue("@SQAmountF", decForeign)
+        cmd.Parameters.AddWithValue("@SQDate", dtpDate.Value.Date)
+        cmd.Parameters.AddWithValue("@SQForeign", blnForeign)
+        cmd.ExecuteNonQuery()
+        cmd = New SqlCommand("UPDATE tbl" & If(blnVendor, "Vendors", "Customers") & " SET decBalDue = ISNULL(decBalDue, 0) + @SQAmount WHERE str" & strP & "Name = @SQName", cn, tr)
+        cmd.Parameters.AddWithValue("@SQAmount", decHome)
+        cmd.Parameters.AddWithValue("@SQName", strName)
+        cmd.ExecuteNonQuery()
     End Sub
 
     ''' <summary>

@@ -1,6 +1,7 @@
 ' 001's journal entries (frmJournalEntry, the General Ledger panel's Journal Entries item): a
-' balanced entry recorded as one journal through clGLEntry.uCommit, an unbalanced one refused,
-' against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+' balanced entry recorded as one journal through clGLEntry.uCommit, an unbalanced one refused, a
+' vendor's line kept as the vendor's open item on the payables account, against the sample company
+' (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -69,6 +70,44 @@ Namespace Forms
                 Using cmd As New SqlCommand("SELECT (SELECT COUNT(*) FROM tblJournal), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1000'), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '4000'), (SELECT COUNT(*) FROM tblJournalEntryDocDT D INNER JOIN tblJournalEntryDoc H ON H.strJEDocID = D.strJEDocID INNER JOIN tblJournal J ON J.lngJourID = H.lngJourID)", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     dr.Read()
                     Assert.Equal("1|250.00|250.00|2", String.Format("{0}|{1:0.00}|{2:0.00}|{3}", dr(0), dr(1), dr(2), dr(3)))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub VendorLineStandsAsTheVendorsOpenItemOnThePayablesAccount()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim blnRecorded As Boolean
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Journal Entries").Tag))
+                                    Using frm As frmJournalEntry = Application.OpenForms.OfType(Of frmJournalEntry)().Single()
+                                        Edit(frm, 1, 1, "AP")
+                                        Edit(frm, 1, 2, "Acme Supplies")
+                                        Edit(frm, 1, 9, 100D) ' the vendor credited: owed 100 more
+                                        Edit(frm, 2, 1, "GL")
+                                        Edit(frm, 2, 2, "6000")
+                                        Edit(frm, 2, 8, 100D)
+                                        frm.btnRecord.PerformClick()
+                                        blnRecorded = Not frm.btnRecord.Enabled
+                                    End Using
+                                End Sub, Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.True(blnRecorded)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT (SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '2000'), (SELECT SUM(D.decAmount) FROM tblVendTrans H INNER JOIN tblVendTransDT D ON D.lngVendTrID = H.lngVendTrID WHERE H.strJEDocID = 'JE-000000001')", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    dr.Read()
+                    Assert.Equal("100.00|100.00|100.00", String.Format("{0:0.00}|{1:0.00}|{2:0.00}", dr(0), dr(1), dr(2)))
                 End Using
             End Using
         End Sub
