@@ -1,8 +1,9 @@
 ' 001's job close (frmManufactureJobClose, the Manufacturing panel's Close Jobs): a job whose work in
 ' progress (100) equals what it makes (one table at its average cost of 100) is picked in
 ' frmManufactureJobPicker and closed: the table enters stock at that cost, the job is marked closed
-' and its work in progress is credited in one journal, against the sample company (CreateDB +
-' InstallCompany) on the SQL Server stand-in.
+' and its work in progress is credited in one journal; a job with work in progress that none of its
+' items carries is refused and left open, against the sample company (CreateDB + InstallCompany) on
+' the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -22,8 +23,8 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        <Fact>
-        Public Sub ClosingAJobPutsItsItemInStockAndCreditsWorkInProgress()
+        ''' <summary>A job making one table (average cost 100) with 100 of work in progress posted for it, plus extraSql.</summary>
+        Private Function CreateJobCompany(ByVal ParamArray extraSql() As String) As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
@@ -41,6 +42,7 @@ Namespace Forms
             batches.Add("INSERT INTO tblManJobByProd (strJBDocID, strPartNumber, strDesc, strLocation, decManQty, decQty) VALUES ('JB1', 'TABLE', 'Table', 'MAIN', 1, 1)")
             batches.Add("INSERT INTO tblManWIP (strWIPDocID, strJBDocID, strWCCode, dteJournalDate, intType) VALUES ('WP1', 'JB1', 'WC1', '2026-06-12', 0)")
             batches.Add("INSERT INTO tblManWIPCompInv (strWIPDocID, intLineNo, strPartNumber, strLocation, decPostQty, decPostAmount, strBOMNumber) VALUES ('WP1', 1, 'LEG', 'MAIN', 4, 100, 'TABLE')")
+            batches.AddRange(extraSql)
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
@@ -55,6 +57,12 @@ Namespace Forms
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
 
+            Return strCompany
+        End Function
+
+        ''' <summary>Picks the job in the job picker and records the close; returns the titles of the message boxes shown.</summary>
+        Private Function CloseTheJob() As List(Of String)
+            Dim lstMessages As New List(Of String)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 Using frm As New frmManufactureJobClose
@@ -65,6 +73,11 @@ Namespace Forms
                                         frm.btnRecord.PerformClick()
                                     End Sub,
                                     Function(dlg)
+                                        If dlg.GetType().Name = "MessageBoxForm" Then
+                                            lstMessages.Add(dlg.Text)
+                                            dlg.Close()
+                                            Return True
+                                        End If
                                         Dim picker = TryCast(dlg, frmManufactureJobPicker)
                                         If picker Is Nothing Then Return False
                                         If picker.lvwJobs.Items.Count > 0 Then
@@ -73,9 +86,18 @@ Namespace Forms
                                         End If
                                         Return True
                                     End Function)
+                    frm.btnRecord.Enabled = False ' nothing left to discard on closing
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
+
+            Return lstMessages
+        End Function
+
+        <Fact>
+        Public Sub ClosingAJobPutsItsItemInStockAndCreditsWorkInProgress()
+            Dim strCompany As String = CreateJobCompany()
+            Assert.Empty(CloseTheJob())
 
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
@@ -89,6 +111,19 @@ Namespace Forms
                 Using cmd As New SqlCommand("SELECT SUM(CASE WHEN intGLNumber = '1300' THEN decCredits - decDebits ELSE 0 END), SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) FROM tblJournalEnt", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
                     Assert.Equal("100|100", String.Format("{0:0.##}|{1:0.##}", dr(0), dr(1)))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub AJobWhoseWorkInProgressItsItemsDoNotCarryIsNotClosed()
+            Dim strCompany As String = CreateJobCompany("INSERT INTO tblManWIPCompOverhead (strWIPDocID, intLineNo, intGLNumber, decAmount, decPostAmount) VALUES ('WP1', 1, '5000', 20, 20)")
+            Assert.Single(CloseTheJob())
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT (SELECT intType FROM tblManJob WHERE strJBDocID = 'JB1'), (SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'TABLE'), (SELECT COUNT(*) FROM tblJournalEnt)", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal(String.Format("{0}|1|0", CInt(PL_JobCloseType.WIP)), String.Format("{0}|{1:0.##}|{2}", dr(0), dr(1), dr(2)))
                 End Using
             End Using
         End Sub
