@@ -172,7 +172,7 @@ Public Class ucRepairs
     ''' Both radio buttons share this handler. Changing the source clears the vendor and the
     ''' document number, because each source picks a different kind of document.
     ''' </summary>
-    Private Sub rdbVendor_Checked(sender As Object, e As System.Windows.RoutedEventArgs)
+    Private Sub rdbVendor_Checked(sender As Object, e As System.Windows.RoutedEventArgs) Handles rdbVendor.Checked, rdbWorkshop.Checked
 
         If Not IsLoading Then
             txtVendNumber.Text = String.Empty
