@@ -65,7 +65,7 @@ Public Class winImportPODReport
 
     Private Sub LoadQuery()
 
-        Dim comQU As Data.DataTable
+        Dim comQU As Global.System.Data.DataTable
 
         Try
             If oDal Is Nothing Then oDal = New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
