@@ -21,8 +21,8 @@ Namespace Reports
             Me.server = server
         End Sub
 
-        Private Sub CreatePostedSampleCompany()
-            AccountsTests.CreateSampleCompany(server)
+        Private Sub CreatePostedSampleCompany(ParamArray strExtraSql() As String)
+            AccountsTests.CreateSampleCompany(server, strExtraSql)
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_ReportTimeout = 90
             mSysVariables.dteCurrentYearBegan = #1/1/2026#
@@ -131,6 +131,19 @@ Namespace Reports
                 Dim table As DataTable = ReportSetupRun.Field(Of arCashBook)(frm, "aReport").DsCashBook1.tblCashBook
                 Assert.Equal({"BalanceForward|0.00", "Payments|-400.00", "Receipts|1150.00"}, Rows(table, "{0}|{1:0.00}", "DebitCredit", "Amount"))
                 Assert.Equal(LedgerBalance("1000"), Sum(table, "Amount"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub TaxSummaryAgreesWithTheTaxAccount()
+            ' The sale's tax record, as the sales invoice keeps it beside its journal.
+            CreatePostedSampleCompany(
+                "INSERT INTO tblTax (dteJournalDate, lngJournalID, strDocNumber, decVAT, decTotal, intModule, intType, strVendCustName, lngTaxID) VALUES ('2026-06-10', 1, 'INV1', 150, 1150, 1, 1, 'Cash', 1)",
+                "INSERT INTO tblTaxDT (strTaxName, intStatus, bitRefundable, intType, decAmtSubTax, decTaxAmt, decTotOthTax, lngTaxID, intLine, strTaxCode) VALUES ('VAT', 0, 1, 1, 1000, 150, 0, 1, 1, 'S')")
+            Using frm = OpenReport(Of frmRptTaxes, frmRptTaxesSetup)("Taxes", Sub(setup) setup.dtpFinish.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arTaxSummary)(frm, "aReport").DsTaxSum1.tblTax
+                Assert.Equal({"VAT|1000.00|150.00"}, Rows(table, "{0}|{1:0.00}|{2:0.00}", "TaxName", "AmtSubToTax", "TaxAmount"))
+                Assert.Equal(LedgerBalance("2400"), Sum(table, "TaxAmount"))
             End Using
         End Sub
 
