@@ -30,7 +30,7 @@ Namespace Forms
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkWIP, bitIsLinkedAccount) VALUES ('1300', 'Work in progress', 1, 1, 5, 'ZAR', 1, 1)")
+            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkWIP, bitIsLinkedAccount) VALUES ('1350', 'Work in progress', 1, 1, 5, 'ZAR', 1, 1)")
             batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
             batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('TABLE', 'Table', 1, 'STOCK', 'Each', 1, 0)")
@@ -108,7 +108,7 @@ Namespace Forms
                     Assert.True(dr.Read())
                     Assert.Equal("2|200", String.Format("{0:0.##}|{1:0.##}", dr(0), dr(1)))
                 End Using
-                Using cmd As New SqlCommand("SELECT SUM(CASE WHEN intGLNumber = '1300' THEN decCredits - decDebits ELSE 0 END), SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) FROM tblJournalEnt", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                Using cmd As New SqlCommand("SELECT SUM(CASE WHEN intGLNumber = '1350' THEN decCredits - decDebits ELSE 0 END), SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) FROM tblJournalEnt", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
                     Assert.Equal("100|100", String.Format("{0:0.##}|{1:0.##}", dr(0), dr(1)))
                 End Using
