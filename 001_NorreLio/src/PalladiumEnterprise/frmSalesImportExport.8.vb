@@ -21,7 +21,7 @@ Partial Public Class frmSalesImportExport
     ''' Creates one sales order per run of rows sharing a PO number, after all rows pass validation.
     ''' Each order also carries the EDI number and store and customer GLNs.
     ''' </summary>
-    Public Sub ImportSOZenvafen()
+    Public Sub ImportSOEdcon()
         Dim sImportForm As frmSales
         Dim strPOField As String
         Dim strLastPOField As String
