@@ -43,6 +43,9 @@ Partial Public Class frmJournalEntry
     Private blnAllowLinkedJE As Boolean
     Private blnIsReRevaluatedForeignCurrency As Boolean
     Private dal As Global.Palladium.DAL.DAL
+    ' Set by FrmPODocsAwaitingApproval: the form opens on that pending entry for its approver.
+    Public blnLoadApproverDoc As Boolean
+    Public strApproverDocNumber As String
 
     Public Sub New()
         InitializeComponent()
@@ -89,8 +92,7 @@ Partial Public Class frmJournalEntry
         ClearForm(True, True)
         ValidateGridAddNewIfNeeded()
         If blnLoadApproverDoc Then
-            ' As frmSales in approval mode: only the approval controls stay on the toolbar (the
-            ' pending entry is loaded when the form is shown, frmJournalEntry.purch.vb).
+            ' As frmSales in approval mode: only the approval controls stay on the toolbar.
             For Each item As ToolStripItem In ToolStrip1.Items
                 item.Visible = False
             Next
@@ -102,6 +104,7 @@ Partial Public Class frmJournalEntry
             cboApprovers.Visible = True
             lblApprovers.Visible = True
             cboApprovers.Enabled = False
+            LoadApprovalDoc(strApproverDocNumber)
         End If
     End Sub
 
