@@ -509,8 +509,9 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkSalesDisc, bitIsLinkedAccount) VALUES ('6100', 'Sales Discounts', 5, 1, 36, 'ZAR', 1, 1);
--- Customers pay in cash into the bank account (the receipts' Paid By list).
-INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Cash', 'Cash', '1000', 0, 0, 1);
+-- Customers pay in cash into the bank account (the receipts' Paid By list, and the sales
+-- invoices' tenders).
+INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder, bitSalesInvoice) VALUES ('Cash', 'Cash', '1000', 0, 0, 1, 1);
 GO
 
 -- The account legend (each type's number range) and the account-number format the account card
