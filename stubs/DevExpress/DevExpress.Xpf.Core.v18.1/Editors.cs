@@ -186,12 +186,18 @@ namespace DevExpress.Xpf.Editors
 
     public class ComboBoxEdit : LookUpEditBase { }
 
+    /// <summary>The list editors' Items: Add gives the new item's index, as 001's setups read it.</summary>
+    public class ListItemCollection : ObservableCollection<object>
+    {
+        public new int Add(object item) { base.Add(item); return Count - 1; }
+    }
+
     /// <summary>The list editors' items, selection and members.</summary>
     public class LookUpEditBase : PopupBaseEdit
     {
         int selectedIndex = -1;
 
-        public ObservableCollection<object> Items { get; } = new ObservableCollection<object>();
+        public ListItemCollection Items { get; } = new ListItemCollection();
         public object ItemsSource { get; set; }
         public ItemsPanelTemplate ItemsPanel { get; set; }
         public DataTemplate ItemTemplate { get; set; }
