@@ -17,7 +17,7 @@ Partial Public Class ucAsset
     ''' Validates and saves the asset and its images. The first failed check throws, is reported,
     ''' and the function returns False without saving.
     ''' </summary>
-    Private Function IsAssetSaved() As Boolean
+    Friend Function IsAssetSaved() As Boolean
         Try
             ' ALWAYS PULL UP THE TAB LOCATION FOR FOCUS
             If txtCode.IsEnabled = True And txtCode.Text.Length = 0 Then
@@ -212,7 +212,7 @@ Partial Public Class ucAsset
         End If
     End Sub
 
-    Private Sub btnDeleteHistory_Click(sender As Object, e As Windows.RoutedEventArgs)
+    Private Sub btnDeleteHistory_Click(sender As Object, e As Windows.RoutedEventArgs) Handles btnDeleteHistory.Click
         ' Returns before the Try, so the history is not refreshed when nothing is selected.
         If dgDeprecationHist.SelectedItems.Count = 0 Then Exit Sub
 
@@ -330,7 +330,7 @@ Partial Public Class ucAsset
                     oJournal.dtpDate.Value = mSysVariables.dteSessionDate
                     oJournal.Hide()
 
-                    oJournal.ShowDialoag()
+                    oJournal.ShowDialog()
                 End If
             End If
 

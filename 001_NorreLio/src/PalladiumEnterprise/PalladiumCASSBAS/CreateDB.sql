@@ -1335,7 +1335,7 @@ CREATE TABLE [dbo].[tblCustomers] (
     [strLinkedIn] nvarchar(100) NULL,
     [strField17] nvarchar(100) NULL,
     [strField18] nvarchar(100) NULL,
-    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    [decCustTotal] decimal(19,4) NULL DEFAULT 0,
     [strEComPassword] nvarchar(255) NULL,
     [dteCreated] datetime NULL,
     [strGeoCord] nvarchar(255) NULL,
@@ -3341,10 +3341,10 @@ CREATE TABLE [dbo].[tblContainers] (
     [decVolD] decimal(19,4) NULL DEFAULT 0,
     [decCuVol] decimal(19,4) NULL DEFAULT 0,
     [decWeight] decimal(19,4) NULL DEFAULT 0,
-    [bitCustMultiple] AS (CAST(0 AS bit)),
-    [strDelVehicleCode] AS (CAST(NULL AS nvarchar(100))),
-    [strDelDriverCode] AS (CAST(NULL AS nvarchar(100))),
-    [strDelRouteCode] AS (CAST(NULL AS nvarchar(100)))
+    [bitCustMultiple] bit NULL DEFAULT 0,
+    [strDelVehicleCode] nvarchar(100) NULL,
+    [strDelDriverCode] nvarchar(100) NULL,
+    [strDelRouteCode] nvarchar(100) NULL
 )
 GO
 
@@ -3356,7 +3356,8 @@ CREATE TABLE [dbo].[tblContainersDT] (
     [decVolH] decimal(19,4) NULL DEFAULT 0,
     [decVolD] decimal(19,4) NULL DEFAULT 0,
     [decCuVol] decimal(19,4) NULL DEFAULT 0,
-    [decWeight] decimal(19,4) NULL DEFAULT 0
+    [decWeight] decimal(19,4) NULL DEFAULT 0,
+    [intCustomerCtr] int NULL
 )
 GO
 
@@ -14055,8 +14056,9 @@ CREATE PROCEDURE [dbo].[prPickTicketsDTBin_List]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT d.[lngId], d.[strPkTkDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[bitPickingBin], 0) AS [bitPickingBin]
+    SELECT d.[lngId], d.[strPkTkDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty], ISNULL(d.[bitPickingBin], 0) AS [bitPickingBin], l.[strPartNumber], l.[strLocation]
     FROM [dbo].[tblPickTicketsDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    LEFT JOIN [dbo].[tblPickTicketsDT] l ON l.[strPkTkDocID] = d.[strPkTkDocID] AND l.[intLineNo] = d.[intLineNo]
     WHERE d.[strPkTkDocID] = @SQstrPkTkDocID
     ORDER BY d.[intLineNo], b.[strBinCode];
 END

@@ -1,0 +1,165 @@
+' The General Ledger panel's reports (frmMain_Ledger's report items: trial balance, income statement,
+' balance sheet, general ledger, cash book, taxes), each run from its setup in its viewer on the
+' sample company (CreateDB and InstallCompany) with two journals posted through clGLEntry.uCommit:
+' a cash sale (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
+' The report's totals agree with the ledger's.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Forms
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Reports
+
+    <Collection("VBSqlServer")>
+    Public Class LedgerReportsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        Private Sub CreatePostedSampleCompany(ParamArray strExtraSql() As String)
+            AccountsTests.CreateSampleCompany(server, strExtraSql)
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_ReportTimeout = 90
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteLYEnded = #12/31/2025#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Post("INV1", "Cash sale", "1000", 1150D, False, "4000", 1000D, True, "2400", 150D, True)
+            Post("PAY1", "Rent", "6000", 400D, False, "1000", 400D, True)
+        End Sub
+
+        ''' <summary>One journal through clGLEntry.uCommit: account, amount and credit flag per line.</summary>
+        Private Shared Sub Post(ByVal strSource As String, ByVal strComment As String, ParamArray lines() As Object)
+            mSystemVariables.cn.Open()
+            Try
+                Dim tx As SqlTransaction = mSystemVariables.cn.BeginTransaction()
+                Dim GL As New clGLEntry(tx, #6/10/2026#, "ZAR", 1, False) With {.Source = strSource, .Comment = strComment}
+                For i As Integer = 0 To lines.Length - 1 Step 3
+                    GL.AddEntry(CStr(lines(i)), CDec(lines(i + 1)), CBool(lines(i + 2)), strComment, 0)
+                Next
+                GL.uCommit(True, False, False, 0)
+                tx.Commit()
+            Finally
+                mSystemVariables.cn.Close()
+            End Try
+        End Sub
+
+        ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, the viewer opens).</summary>
+        Private Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
+            Using main As New frmMain, panel As New frmMain_Ledger
+                mSystemVariables.MainForm = main
+                Dim strTag As String = CStr(panel.lvwReports.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = strItem).Tag)
+                Dim viewer As TViewer = DirectCast(Activator.CreateInstance(GetType(TViewer), True), TViewer)
+                Assert.StartsWith(GetType(TViewer).Name, strTag)
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of TSetup)(viewer, choose))
+                Return viewer
+            End Using
+        End Function
+
+        Private Shared Function Sum(ByVal table As DataTable, ByVal strColumn As String) As Decimal
+            Return table.Rows.Cast(Of DataRow)().Sum(Function(r) If(IsDBNull(r(strColumn)), 0D, CDec(r(strColumn))))
+        End Function
+
+        Private Shared Function Rows(ByVal table As DataTable, ByVal strFormat As String, ParamArray strColumns() As String) As String()
+            Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Format(strFormat, strColumns.Select(Function(c) r(c)).ToArray())).ToArray()
+        End Function
+
+        Private Shared Function LedgerBalance(ByVal strGLNumber As String) As Decimal
+            mSystemVariables.cn.Open()
+            Try
+                Using cmd As New SqlCommand("SELECT decBalance FROM tblAccounts WHERE intGLNumber = @SQGL", mSystemVariables.cn)
+                    cmd.Parameters.AddWithValue("@SQGL", strGLNumber)
+                    Return CDec(cmd.ExecuteScalar())
+                End Using
+            Finally
+                mSystemVariables.cn.Close()
+            End Try
+        End Function
+
+        <Fact>
+        Public Sub IncomeStatementNetsToTheCurrentEarnings()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptIncome, frmRptIncomeSetup)("Income Statement", Sub(setup) setup.dtpFinish.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arIncome)(frm, "aReport").DsBalSheet1.tblBalSheet
+                Assert.Equal({"4000|1000.00", "6000|400.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
+                Assert.Equal(LedgerBalance("3100"), Sum(table.Select("Type = 4").CopyToDataTable(), "Balance") - Sum(table.Select("Type = 5").CopyToDataTable(), "Balance"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub BalanceSheetShowsTheBalancesAsAtItsDate()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptBalSheet, frmRptBalSheetSetup)("Balance Sheet", Sub(setup) setup.dtpAsAt.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arBalSheet)(frm, "aReport").DsBalSheet1.tblBalSheet
+                Assert.Equal({"1000|750.00", "2400|150.00", "3100|600.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub GeneralLedgerListsTheAccountsJournalLines()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptGeneral, frmRptGeneralSetup)("General Ledger",
+                Sub(setup)
+                    setup.dtpStart.Value = #1/1/2026#
+                    setup.dtpFinish.Value = #6/30/2026#
+                End Sub)
+                Dim table As DataTable = ReportSetupRun.Field(Of arGeneral)(frm, "aReport").DsGeneral1.tblGeneral
+                Assert.Equal({"1000|INV1|1150.00|0.00", "2400|INV1|0.00|150.00", "4000|INV1|0.00|1000.00", "1000|PAY1|0.00|400.00", "6000|PAY1|400.00|0.00"},
+                             Rows(table.Select("Journal > 0").CopyToDataTable(), "{0}|{1}|{2:0.00}|{3:0.00}", "Account", "Source", "Debits", "Credits"))
+                Assert.Equal(Sum(table, "Debits"), Sum(table, "Credits"))
+                Assert.Equal(LedgerBalance("1000"), Sum(table.Select("Account = '1000'").CopyToDataTable(), "Amount"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub CashBookShowsTheBanksReceiptsAndPayments()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptCashBook, frmRptCashBookSetup)("Cash Book",
+                Sub(setup)
+                    setup.dtpStart.Value = #1/1/2026#
+                    setup.dtpFinish.Value = #6/30/2026#
+                    setup.lvwAccounts.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "1000").Selected = True
+                End Sub)
+                Dim table As DataTable = ReportSetupRun.Field(Of arCashBook)(frm, "aReport").DsCashBook1.tblCashBook
+                Assert.Equal({"BalanceForward|0.00", "Payments|-400.00", "Receipts|1150.00"}, Rows(table, "{0}|{1:0.00}", "DebitCredit", "Amount"))
+                Assert.Equal(LedgerBalance("1000"), Sum(table, "Amount"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub TaxSummaryAgreesWithTheTaxAccount()
+            ' The sale's tax record, as the sales invoice keeps it beside its journal.
+            CreatePostedSampleCompany(
+                "INSERT INTO tblTax (dteJournalDate, lngJournalID, strDocNumber, decVAT, decTotal, intModule, intType, strVendCustName, lngTaxID) VALUES ('2026-06-10', 1, 'INV1', 150, 1150, 1, 1, 'Cash', 1)",
+                "INSERT INTO tblTaxDT (strTaxName, intStatus, bitRefundable, intType, decAmtSubTax, decTaxAmt, decTotOthTax, lngTaxID, intLine, strTaxCode) VALUES ('VAT', 0, 1, 1, 1000, 150, 0, 1, 1, 'S')")
+            Using frm = OpenReport(Of frmRptTaxes, frmRptTaxesSetup)("Taxes", Sub(setup) setup.dtpFinish.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arTaxSummary)(frm, "aReport").DsTaxSum1.tblTax
+                Assert.Equal({"VAT|1000.00|150.00"}, Rows(table, "{0}|{1:0.00}|{2:0.00}", "TaxName", "AmtSubToTax", "TaxAmount"))
+                Assert.Equal(LedgerBalance("2400"), Sum(table, "TaxAmount"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub TrialBalanceDebitsEqualCreditsAndShowTheAccountsBalances()
+            CreatePostedSampleCompany()
+            Using frm = OpenReport(Of frmRptTrialBal, frmRptTrialBalSetup)("Trial Balance", Sub(setup) setup.dtpAsAt.Value = #6/30/2026#)
+                Dim table As DataTable = ReportSetupRun.Field(Of arTrialBal)(frm, "aReport").DsTrialBal1.tblTrialBal
+                Assert.Equal({"1000|750.00|0.00", "2400|0.00|150.00", "4000|0.00|1000.00", "6000|400.00|0.00"},
+                             table.Rows.Cast(Of DataRow)().Where(Function(r) CDec(r("Debits")) <> 0 OrElse CDec(r("Credits")) <> 0).
+                                 Select(Function(r) String.Format("{0}|{1:0.00}|{2:0.00}", r("AcctNumber"), r("Debits"), r("Credits"))).ToArray())
+                Assert.Equal(1150D, Sum(table, "Debits"))
+                Assert.Equal(1150D, Sum(table, "Credits"))
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
