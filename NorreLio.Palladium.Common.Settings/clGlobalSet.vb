@@ -22,6 +22,7 @@ Public Class clGlobalSet
         BrowseAR = 3
         frmBrowserAR = 3
         POS = 4
+        frmBrowserAP = 5
         DashBoard = 8
     End Enum
 
@@ -44,6 +45,11 @@ Public Class clGlobalSet
     Public Property AREnquiriesDateToo As Date = Date.Today
     Public Property AREnquiriesSOSelection As String = ""
     Public Property AREnquiriesSQSelection As String = ""
+    Public Property APEnquiriesTimeFrame As String = ""
+    Public Property APEnquiriesDateFrom As Date = Date.Today
+    Public Property APEnquiriesDateToo As Date = Date.Today
+    Public Property APEnquiriesPOSelection As String = ""
+    Public Property APEnquiriesRQSelection As String = ""
     Public Property InvEnquiriesTimeFrame As String = ""
     Public Property InvEnquiriesDateFrom As Date = Date.Today
     Public Property InvEnquiriesDateTo As Date = Date.Today

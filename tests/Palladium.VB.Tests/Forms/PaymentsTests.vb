@@ -117,6 +117,37 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub EnquiriesShowTheVendorsCardAndOpenInvoice()
+            CreateSample()
+            mSystemVariables.PL_oCurrentUser.APBrowser = True
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Dim frm As frmPayments = OpenPayments("Acme Supplies")
+                Try
+                    ' The payment's Account Enquiries button opens the payables browser on its vendor.
+                    DialogPlay.Play(Sub() frm.cmdEnquiries.PerformClick(), Function(dlg) False)
+                    Using browser As frmBrowserAP = Application.OpenForms.OfType(Of frmBrowserAP)().Single()
+                        Dim card As New Dictionary(Of String, String)
+                        For r As Integer = 1 To browser.fgVendorInfo.Rows.Count - 1
+                            card(CStr(browser.fgVendorInfo(r, 0))) = CStr(browser.fgVendorInfo(r, 1))
+                        Next
+                        Assert.Equal("Acme Supplies", card("Name"))
+                        Assert.Equal("230.00", card("Balance"))
+                        DialogPlay.Play(Sub() browser.tcVendorBrowser.SelectedTab = browser.tpAccountAge, Function(dlg) False)
+                        Dim invoices As New List(Of String)
+                        For r As Integer = 1 To browser.fgAgeAnalisis.Rows.Count - 1
+                            invoices.Add(CStr(browser.fgAgeAnalisis(r, "Invoice")) & "|" & CStr(browser.fgAgeAnalisis(r, "Transaction")) & "|" & CDec(browser.fgAgeAnalisis(r, "Total")).ToString("0.00"))
+                        Next
+                        Assert.Contains("PI-000000001|Purchase Invoice|230.00", invoices)
+                    End Using
+                Finally
+                    frm.Dispose()
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub ReversedPaymentLeavesTheInvoiceOwingAgain()
             Dim strCompany As String = CreateSample()
             Using main As New frmMain
