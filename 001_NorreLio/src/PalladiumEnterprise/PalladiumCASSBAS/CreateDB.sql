@@ -5670,7 +5670,8 @@ CREATE TABLE [dbo].[tblJournalEntryDocCB] (
     [decExchange] decimal(19,4) NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [dteSystemDate] datetime NULL,
-    [strUserName] nvarchar(255) NULL
+    [strUserName] nvarchar(255) NULL,
+    [intUpdateBank] int NULL
 )
 GO
 
@@ -5683,7 +5684,10 @@ CREATE TABLE [dbo].[tblJournalEntryDocCBDT] (
     [intLineNo] int NULL,
     [decLineTotInc] decimal(19,4) NULL DEFAULT 0,
     [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
-    [strLineComment] nvarchar(max) NULL
+    [strLineComment] nvarchar(max) NULL,
+    [strTaxCode] nvarchar(50) NULL,
+    [intDept] int NULL,
+    [strLineReference] nvarchar(100) NULL
 )
 GO
 
