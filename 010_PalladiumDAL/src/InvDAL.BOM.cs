@@ -112,6 +112,13 @@ namespace Palladium.DAL
         /// <summary>Whether the user may use this bin (IsAllowEditing), as the sales form reads it.</summary>
         public bool? HasAccess { get { return IsAllowEditing; } }
 
+        /// <summary>The receiving form's name for the document line the bin row belongs to (intRowId).</summary>
+        public int intDocumentLineId { get { return intRowId; } set { intRowId = value; } }
+
+        /// <summary>The bin's former code and its zone, which the receiving form also matches a typed bin by; the bin searches fill neither.</summary>
+        public string strOldBinCode { get; set; }
+        public string strZoneCode { get; set; }
+
         /// <summary>The sales form's name for the location (strLocName).</summary>
         public string strWarehouseCode { get { return strLocName; } set { strLocName = value; } }
 
@@ -245,6 +252,10 @@ namespace Palladium.DAL
 
         /// <summary>The purchase form's name for the line number (its grid row).</summary>
         public int intRowId { get { return intLineNo; } set { intLineNo = value; } }
+
+        /// <summary>The receiving form's names for the goods received voucher's line number.</summary>
+        public int intDocDtPgId { get { return intLineNo; } set { intLineNo = value; } }
+        public int lngDocDetId { get { return intLineNo; } set { intLineNo = value; } }
 
         /// <summary>The line's item on a goods received voucher's bin line.</summary>
         public string strPartNum { get; set; }

@@ -27,6 +27,11 @@ namespace Palladium.Common.Helpers
             public SMSGatewayException(string message) : base(message) { }
         }
 
+        public class UserPrivilegeException : NorreLio.Palladium.Common.Settings.UserPrivilegeException
+        {
+            public UserPrivilegeException(string message) : base(message) { }
+        }
+
         public class NoDataFoundException : NorreLio.Palladium.Common.Settings.NoDataFoundException
         {
             public NoDataFoundException(string message) : base(message) { }

@@ -247,7 +247,7 @@ Partial Public Class frmWHReceiving
     Private Function AllowSerialLotRowChange(intRow As Integer) As Boolean
 
         ' A row whose Serial cell is not true is always allowed.
-        If CBool(flxPurchases.Item(intRow, enumPurchasesGrid.Serial)) = False Then
+        If CBool(flxPurchases.Item(intRow, GRVGrid.InventorySerial)) = False Then
             Return True
         Else
 

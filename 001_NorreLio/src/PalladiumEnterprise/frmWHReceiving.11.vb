@@ -150,12 +150,12 @@ Partial Public Class frmWHReceiving
     End Sub
 
     Private Sub Panel_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragDrop
-        FileDragDrop(sender, e, strTempGuid, Me.btnFiles)
+        clCommonFunctions.FileDragDrop(sender, e, strTempGuid, Me.btnFiles)
     End Sub
 
 
     Private Sub Panel_DragEnter(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragEnter
-        FileDragEnter(sender, e)
+        clCommonFunctions.FileDragEnter(sender, e)
     End Sub
 
     Private Sub getAllBinItems(strPartNumber As String, strLocName As String, intRowId As Integer, Optional strDocId As String = "")

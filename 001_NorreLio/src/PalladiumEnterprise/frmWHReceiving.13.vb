@@ -41,12 +41,12 @@ Partial Public Class frmWHReceiving
         ' Grid row 0 is skipped. The first data row can only start from the system's next free lot
         ' number, because no earlier row exists to continue from.
         For i = 1 To flxPurchases.Rows.Count - 1
-            If flxPurchases(i, eLineGrid.Assign) = True AndAlso CStr(flxPurchases(i, eLineGrid.SerialXType)) = "Assigned" Then
+            If flxPurchases(i, GRVGrid.InventorySerial) = True AndAlso CStr(flxPurchases(i, GRVGrid.SerialLotNo)) = "Assigned" Then
                 If i = 1 Then
                     Dim currentSerialNumberList = CType(flxPurchases.Rows(i).UserData, clSerialNumbers)
                     Dim serialType = currentSerialNumberList(0).SerialLotType
                     If serialType = 1 Then
-                        Dim autoNumberTable = clInvLotNumber.GetLatestNextLotNumber(currentSerialNumberList(currentSerialNumberList.Count - 1).InvSerialType, Nothing, CStr(flxPurchases(i, eLineGrid.ItemId)))
+                        Dim autoNumberTable = clInvLotNumber.GetLatestNextLotNumber(currentSerialNumberList(currentSerialNumberList.Count - 1).InvSerialType, Nothing, CStr(flxPurchases(i, GRVGrid.PartNumber)))
                         If autoNumberTable.Rows(0)("bitAutoCreateLotNumber") = True Then
                             Dim currentNumberPart = clInvLotNumber.GetNumberPartFromCreatedLotNumber(currentSerialNumberList(0).SerialNumber, CInt(autoNumberTable.Rows(0)("intFormat")))
                             ' Lots are renumbered only when the system's next number has moved
@@ -72,17 +72,17 @@ Partial Public Class frmWHReceiving
                 End If
                 If i > 1 Then
 
-                    Dim currentItemId As String = CStr(flxPurchases(i, eLineGrid.ItemId))
+                    Dim currentItemId As String = CStr(flxPurchases(i, GRVGrid.PartNumber))
                     Dim lastUsedNumberPart = 0
 
                     ' Later matching rows overwrite lastUsedNumberPart, so the nearest earlier row
                     ' of the same item sets where this row continues.
                     For k = 1 To i - 1
-                        If currentItemId = flxPurchases(k, eLineGrid.ItemId) AndAlso CStr(flxPurchases(k, eLineGrid.SerialXType)) = "Assigned" Then
+                        If currentItemId = flxPurchases(k, GRVGrid.PartNumber) AndAlso CStr(flxPurchases(k, GRVGrid.SerialLotNo)) = "Assigned" Then
                             Dim serialNumberList = CType(flxPurchases.Rows(k).UserData, clSerialNumbers)
                             Dim serialType = serialNumberList(0).SerialLotType
                             If serialType = 1 Then
-                                Dim autoNumberTable = clInvLotNumber.GetLotNumberDetails(serialNumberList(serialNumberList.Count - 1).InvSerialType, Nothing, CStr(flxPurchases(i, eLineGrid.ItemId)))
+                                Dim autoNumberTable = clInvLotNumber.GetLotNumberDetails(serialNumberList(serialNumberList.Count - 1).InvSerialType, Nothing, CStr(flxPurchases(i, GRVGrid.PartNumber)))
                                 If autoNumberTable.Rows(0)("bitAutoCreateLotNumber") = True Then
                                     Dim lotNumberFormat = CInt(autoNumberTable.Rows(0)("intFormat"))
                                     ' The last lot of that row is taken as its highest number.
@@ -99,7 +99,7 @@ Partial Public Class frmWHReceiving
                         ' Zero means no earlier row of this item has auto-created lots. That case
                         ' is handled at the block below instead.
                         If Not lastUsedNumberPart = 0 Then
-                            Dim autoNumberTable = clInvLotNumber.GetLotNumberDetails(currentSerialNumberList(0).InvSerialType, Nothing, CStr(flxPurchases(i, eLineGrid.ItemId)))
+                            Dim autoNumberTable = clInvLotNumber.GetLotNumberDetails(currentSerialNumberList(0).InvSerialType, Nothing, CStr(flxPurchases(i, GRVGrid.PartNumber)))
                             If autoNumberTable.Rows(0)("bitAutoCreateLotNumber") = True Then
                                 Dim lotNumberFormat = CInt(autoNumberTable.Rows(0)("intFormat"))
                                 Dim currentNumberPart = clInvLotNumber.GetNumberPartFromCreatedLotNumber(currentSerialNumberList(0).SerialNumber, lotNumberFormat)
@@ -129,7 +129,7 @@ Partial Public Class frmWHReceiving
                             Dim currentSerialNumberList1 = CType(flxPurchases.Rows(i).UserData, clSerialNumbers)
                             Dim serial_Type1 = currentSerialNumberList1(0).SerialLotType
                             If serial_Type1 = 1 Then
-                                Dim autoNumberTable = clInvLotNumber.GetLatestNextLotNumber(currentSerialNumberList1(currentSerialNumberList1.Count - 1).InvSerialType, Nothing, CStr(flxPurchases(i, eLineGrid.ItemId)))
+                                Dim autoNumberTable = clInvLotNumber.GetLatestNextLotNumber(currentSerialNumberList1(currentSerialNumberList1.Count - 1).InvSerialType, Nothing, CStr(flxPurchases(i, GRVGrid.PartNumber)))
                                 If autoNumberTable.Rows(0)("bitAutoCreateLotNumber") = True Then
 
                                     Dim currentNumberPart = clInvLotNumber.GetNumberPartFromCreatedLotNumber(currentSerialNumberList1(0).SerialNumber, CInt(autoNumberTable.Rows(0)("intFormat")))
