@@ -132,6 +132,14 @@ namespace Palladium.DAL
 
         /// <summary>The bin row's key, which the adjustment form matches against its line's column 23.</summary>
         public string rowguid { get; set; }
+
+        /// <summary>The assembly form's names for the bin's total (on hand) and working (available) quantities.</summary>
+        public decimal decTotalQty { get { return decOnHand; } }
+        public decimal decWorkingQty { get { return decAvail; } }
+
+        /// <summary>The batch/expiry record the bin's stock belongs to, which the assembly form matches exactly when asked.</summary>
+        [DataMember(IsRequired = false)]
+        public long lngItemBatchExpiryId { get; set; }
     }
 
     /// <summary>

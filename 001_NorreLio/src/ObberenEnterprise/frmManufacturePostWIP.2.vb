@@ -238,7 +238,7 @@ Partial Public Class frmManufacturePostWIP
         End If
 
         ' Sets the file button to show whether files already exist under the current key.
-        General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+        Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
 
         Return True
     End Function

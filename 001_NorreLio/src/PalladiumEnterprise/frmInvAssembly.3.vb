@@ -62,24 +62,24 @@ Partial Public Class frmInvAssembly
 
             Dim oDAL As DAL = New DAL(mSysVariables.PL_CurrentConnectionString)
 
-            Dim doc As Document = New Document()
+            Dim doc As Global.Palladium.DAL.Document = New Global.Palladium.DAL.Document()
             doc.strDocumentNumber = strProdNumber
 
             ' When the job is tied to an inventory work order, attachments are searched under that
             ' work order ID instead of the production number.
             If Not String.IsNullOrWhiteSpace(strInvDocID) Then
                 doc.strDocumentNumber = strInvDocID
-                General.SetExistingFiles(strInvDocID, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+                Global.Palladium.Controls.General.SetExistingFiles(strInvDocID, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
             Else
-                General.SetExistingFiles(strProdNumber, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+                Global.Palladium.Controls.General.SetExistingFiles(strProdNumber, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
             End If
 
-            Dim files As List(Of Document) = oDAL.Documents_Search(doc)
+            Dim files As List(Of Global.Palladium.DAL.Document) = oDAL.Documents_Search(doc)
 
 
             ' Each document found for the job or work order is saved again under strTempGuid with
             ' lngDocumentID cleared, so the attachments follow the entry now being built.
-            For Each f As Document In files
+            For Each f As Global.Palladium.DAL.Document In files
                 f.strDocumentNumber = strTempGuid
                 f.lngDocumentID = Nothing
                 oDAL.Documents_Save(f)

@@ -59,7 +59,7 @@ Partial Public Class frmManufacturePostWIP
 
                     getAllBinItems(flxInventory.Item(Row, 2), flxInventory.Item(Row, 4), Row, txtDocNumber.Text)
                     ' Bin entries are keyed by the row index as a string.
-                    listInvBinExtRowId.RemoveAll(Function(x) x.strRowId = Row.ToString())
+                    listInvBinExtRowId.RemoveAll(Function(x) x.intRowId = Row)
 
                 Catch ex As Exception
                     Throw ex
