@@ -180,8 +180,20 @@ Partial Public Class frmWHReceiving
                     End If
                 End While
             End Using
+            ' Each line's receiving bins, and its default bin (else its first) taking the line's
+            ' quantity, as frmPurchases assigns the bins of the GRVs it converts.
             For r As Integer = 1 To flxPurchases.Rows.Count - 1
                 If Len(CStr(flxPurchases(r, GRVGrid.TaxCode))) > 0 Then ReCalcuateTaxObject(r, GRVGrid.PartNumber, GRVGrid.TaxCode, GRVGrid.TaxObj, GRVGrid.Amount, GRVGrid.Tax)
+                If CInt(flxPurchases(r, GRVGrid.ItemType)) = 5 Then Continue For
+                Dim intRowId As Integer = CInt(flxPurchases(r, GRVGrid.RowId))
+                getAllBinItems(CStr(flxPurchases(r, GRVGrid.PartNumber)), CStr(flxPurchases(r, GRVGrid.Location)), intRowId, PONumber)
+                Dim intBin As Integer = listInvBinExt.FindIndex(Function(y) y.intRowId = intRowId AndAlso y.bitDefault AndAlso y.intOrder = 0)
+                If intBin < 0 Then intBin = listInvBinExt.FindIndex(Function(y) y.intRowId = intRowId)
+                If intBin < 0 Then Continue For
+                flxPurchases(r, GRVGrid.Bin) = listInvBinExt(intBin).strBinCode
+                flxPurchases(r, GRVGrid.BinCode) = listInvBinExt(intBin).strBinCode
+                flxPurchases(r, GRVGrid.BinId) = listInvBinExt(intBin).lngBinId
+                If CInt(flxPurchases(r, GRVGrid.ItemType)) = 1 Then UpdateBinQtyAssignList(r, CStr(flxPurchases(r, GRVGrid.PartNumber)), listInvBinExt(intBin).strBinCode, CDec(flxPurchases(r, GRVGrid.ReceivedQty)), listInvBinExt(intBin).lngBinId)
             Next
             If flxPurchases.Rows.Count = 1 Then Throw New InvalidUserOperationException("Purchase order " & PONumber & " has nothing left to receive.")
         Catch ex As Exception

@@ -1,0 +1,88 @@
+' 001's goods received (frmWHReceiving, the Warehouse panel's Receiving item): a purchase order's
+' lines received into their default bin, stock in at the order's price against the GRV account and
+' the order cleared, against the sample company (CreateDB + InstallCompany) on the SQL Server
+' stand-in.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class WHReceivingTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub PurchaseOrderIsReceivedIntoStock()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2100', 'Goods Received', 2, 0, 1, 1)")
+            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 5, 100, 0)")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)")
+            batches.Add("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-000000001', 1, 'Acme Supplies', '2026-06-10', 'R-1', 69, 0, 0, 'ZAR', 1, 60, 9)")
+            batches.Add("INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')")
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .IsAdmin = True, .APReceiving = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstErrors As New List(Of String)
+            Dim strNumber As String = ""
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Warehouse
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Receiving").Tag))
+                                End Using
+                                Using frm As frmWHReceiving = Application.OpenForms.OfType(Of frmWHReceiving)().Single()
+                                    frm.LoadPOForReceiving("PO-000000001")
+                                    frm.btnRecord.PerformClick()
+                                    strNumber = If(frm.btnRecord.Enabled, "", frm.txtDocNumber.Text)
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.Empty(lstErrors)
+            Assert.Equal("GR-000000001", strNumber)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                ' 5 in at 12.00 each, into the default bin; the order has nothing left and is cleared.
+                Assert.Equal("15.0000|160.0000|15.0000", value("SELECT CAST(e.decOnHand AS varchar) + '|' + CAST(e.decValue AS varchar) + '|' + CAST(b.decOnHand AS varchar) FROM tblInvExt e JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber AND b.strLocName = e.strLocName WHERE e.strPartNumber = 'WIDGET' AND e.strLocName = 'MAIN'"))
+                Assert.Equal("0.0000|True", value("SELECT CAST(d.decBuyQtyRemain AS varchar) + '|' + CAST(CAST(h.bitCleared AS bit) AS varchar) FROM tblOrderDocPDT d JOIN tblOrderDocP h ON h.strOrdPDocID = d.strOrdPDocID"))
+                Assert.Equal("5.0000|5.0000|1", value("SELECT CAST(decBuyGRVQtyRemain AS varchar) + '|' + CAST(decStockGRVQtyRemain AS varchar) + '|' + (SELECT CAST(COUNT(*) AS varchar) FROM tblOrderDocPGDTBin) FROM tblOrderDocPGDT WHERE strOrdPGDocID = 'GR-000000001'"))
+                Assert.Equal("60.00|-60.00", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '2100' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
+                Assert.Equal("1", value("SELECT CAST(lngGVNumber AS varchar) FROM tblLastIDs"))
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
