@@ -254,6 +254,9 @@ Partial Public Class frmWHReceiving
                     End If
                 End While
             End Using
+            For r As Integer = 1 To flxPurchases.Rows.Count - 1
+                If Len(CStr(flxPurchases(r, GRVGrid.TaxCode))) > 0 Then ReCalcuateTaxObject(r, GRVGrid.PartNumber, GRVGrid.TaxCode, GRVGrid.TaxObj, GRVGrid.Amount, GRVGrid.Tax)
+            Next
             LoadBinItems()
             blnPosted = True
             flxPurchases.AllowEditing = False
@@ -443,6 +446,19 @@ Partial Public Class frmWHReceiving
         If frm.ShowDialog(Me) = DialogResult.OK AndAlso Len(frm.strPickedDocNumber) > 0 Then LoadPOForReceiving(frm.strPickedDocNumber)
         dtePickerStartDate = frm.dtpStart.Value
         dtePickerEndDate = frm.dtpEnd.Value
+    End Sub
+
+    ''' <summary>
+    ''' Remove (File menu), which nothing started: a recorded receipt is reversed by RemoveDocument
+    ''' once the user agrees, for users with the receiving removal right, as the bulk request for
+    ''' quotation's Remove does.
+    ''' </summary>
+    Private Sub mnuFileRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFileRemove.Click
+        If blnPosted = False Then Exit Sub
+        If mSystemVariables.PL_oCurrentUser.APReceivingRemove = False Then Exit Sub
+        If MessageBox.Show("Are you sure you wish to remove this document?" & vbCrLf & "Your user ID will be logged as part of this transaction." & vbCrLf & vbCrLf & mSystemVariables.PL_MessageDisplay,
+                           Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+        RemoveDocument()
     End Sub
 
     Private Sub mnuFileClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFileClose.Click
