@@ -180,8 +180,20 @@ Partial Public Class frmWHReceiving
                     End If
                 End While
             End Using
+            ' Each line's receiving bins, and its default bin (else its first) taking the line's
+            ' quantity, as frmPurchases assigns the bins of the GRVs it converts.
             For r As Integer = 1 To flxPurchases.Rows.Count - 1
                 If Len(CStr(flxPurchases(r, GRVGrid.TaxCode))) > 0 Then ReCalcuateTaxObject(r, GRVGrid.PartNumber, GRVGrid.TaxCode, GRVGrid.TaxObj, GRVGrid.Amount, GRVGrid.Tax)
+                If CInt(flxPurchases(r, GRVGrid.ItemType)) = 5 Then Continue For
+                Dim intRowId As Integer = CInt(flxPurchases(r, GRVGrid.RowId))
+                getAllBinItems(CStr(flxPurchases(r, GRVGrid.PartNumber)), CStr(flxPurchases(r, GRVGrid.Location)), intRowId, PONumber)
+                Dim intBin As Integer = listInvBinExt.FindIndex(Function(y) y.intRowId = intRowId AndAlso y.bitDefault AndAlso y.intOrder = 0)
+                If intBin < 0 Then intBin = listInvBinExt.FindIndex(Function(y) y.intRowId = intRowId)
+                If intBin < 0 Then Continue For
+                flxPurchases(r, GRVGrid.Bin) = listInvBinExt(intBin).strBinCode
+                flxPurchases(r, GRVGrid.BinCode) = listInvBinExt(intBin).strBinCode
+                flxPurchases(r, GRVGrid.BinId) = listInvBinExt(intBin).lngBinId
+                If CInt(flxPurchases(r, GRVGrid.ItemType)) = 1 Then UpdateBinQtyAssignList(r, CStr(flxPurchases(r, GRVGrid.PartNumber)), listInvBinExt(intBin).strBinCode, CDec(flxPurchases(r, GRVGrid.ReceivedQty)), listInvBinExt(intBin).lngBinId)
             Next
             If flxPurchases.Rows.Count = 1 Then Throw New InvalidUserOperationException("Purchase order " & PONumber & " has nothing left to receive.")
         Catch ex As Exception
@@ -242,6 +254,9 @@ Partial Public Class frmWHReceiving
                     End If
                 End While
             End Using
+            For r As Integer = 1 To flxPurchases.Rows.Count - 1
+                If Len(CStr(flxPurchases(r, GRVGrid.TaxCode))) > 0 Then ReCalcuateTaxObject(r, GRVGrid.PartNumber, GRVGrid.TaxCode, GRVGrid.TaxObj, GRVGrid.Amount, GRVGrid.Tax)
+            Next
             LoadBinItems()
             blnPosted = True
             flxPurchases.AllowEditing = False
@@ -431,6 +446,19 @@ Partial Public Class frmWHReceiving
         If frm.ShowDialog(Me) = DialogResult.OK AndAlso Len(frm.strPickedDocNumber) > 0 Then LoadPOForReceiving(frm.strPickedDocNumber)
         dtePickerStartDate = frm.dtpStart.Value
         dtePickerEndDate = frm.dtpEnd.Value
+    End Sub
+
+    ''' <summary>
+    ''' Remove (File menu), which nothing started: a recorded receipt is reversed by RemoveDocument
+    ''' once the user agrees, for users with the receiving removal right, as the bulk request for
+    ''' quotation's Remove does.
+    ''' </summary>
+    Private Sub mnuFileRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFileRemove.Click
+        If blnPosted = False Then Exit Sub
+        If mSystemVariables.PL_oCurrentUser.APReceivingRemove = False Then Exit Sub
+        If MessageBox.Show("Are you sure you wish to remove this document?" & vbCrLf & "Your user ID will be logged as part of this transaction." & vbCrLf & vbCrLf & mSystemVariables.PL_MessageDisplay,
+                           Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+        RemoveDocument()
     End Sub
 
     Private Sub mnuFileClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFileClose.Click
