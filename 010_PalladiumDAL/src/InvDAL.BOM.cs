@@ -112,6 +112,13 @@ namespace Palladium.DAL
         /// <summary>Whether the user may use this bin (IsAllowEditing), as the sales form reads it.</summary>
         public bool? HasAccess { get { return IsAllowEditing; } }
 
+        /// <summary>The receiving form's name for the document line the bin row belongs to (intRowId).</summary>
+        public int intDocumentLineId { get { return intRowId; } set { intRowId = value; } }
+
+        /// <summary>The bin's former code and its zone, which the receiving form also matches a typed bin by; the bin searches fill neither.</summary>
+        public string strOldBinCode { get; set; }
+        public string strZoneCode { get; set; }
+
         /// <summary>The sales form's name for the location (strLocName).</summary>
         public string strWarehouseCode { get { return strLocName; } set { strLocName = value; } }
 
@@ -120,6 +127,26 @@ namespace Palladium.DAL
 
         /// <summary>The sales form's name for the bin id (lngBinId).</summary>
         public long lngBinNo { get { return lngBinId; } set { lngBinId = value; } }
+
+        /// <summary>The delivery advice's name for the default flag (bitDefault).</summary>
+        public bool chrIsDefault { get { return bitDefault; } set { bitDefault = value; } }
+
+        /// <summary>The adjustment form's name for the quantity taken from this bin (decIssueQty).</summary>
+        public decimal decQty { get { return decIssueQty; } set { decIssueQty = value; } }
+
+        /// <summary>The adjustment form's name for the document line (intRowId).</summary>
+        public int RowID { get { return intRowId; } set { intRowId = value; } }
+
+        /// <summary>The bin row's key, which the adjustment form matches against its line's column 23.</summary>
+        public string rowguid { get; set; }
+
+        /// <summary>The assembly form's names for the bin's total (on hand) and working (available) quantities.</summary>
+        public decimal decTotalQty { get { return decOnHand; } }
+        public decimal decWorkingQty { get { return decAvail; } }
+
+        /// <summary>The batch/expiry record the bin's stock belongs to, which the assembly form matches exactly when asked.</summary>
+        [DataMember(IsRequired = false)]
+        public long lngItemBatchExpiryId { get; set; }
     }
 
     /// <summary>
@@ -234,10 +261,17 @@ namespace Palladium.DAL
         /// <summary>The purchase form's name for the line number (its grid row).</summary>
         public int intRowId { get { return intLineNo; } set { intLineNo = value; } }
 
+        /// <summary>The receiving form's names for the goods received voucher's line number.</summary>
+        public int intDocDtPgId { get { return intLineNo; } set { intLineNo = value; } }
+        public int lngDocDetId { get { return intLineNo; } set { intLineNo = value; } }
+
         /// <summary>The line's item on a goods received voucher's bin line.</summary>
         public string strPartNum { get; set; }
 
         /// <summary>The line's item on a supplier invoice's bin line.</summary>
         public string strPartNumber { get; set; }
+
+        /// <summary>The location of the pick ticket line the bin belongs to (the job close matches a line's bins by item and location).</summary>
+        public string strLocName { get; set; }
     }
 }
