@@ -157,6 +157,15 @@ Partial Friend Class frmPurchases
             End With
             AddHeaderParameters(cmdHead)
             cmdHead.ExecuteNonQuery()
+            ' The document fields and foreign totals, which the order's loader reads back.
+            Dim cmdFields As New SqlCommand("UPDATE tblOrderDocP SET decSubTotalF = @SQSubTotalF, decVATF = @SQVATF" & String.Concat(Enumerable.Range(1, 12).Select(Function(f) ", strField" & f & " = @SQField" & f)) & " WHERE strOrdPDocID = @SQDocNumber", cn, trn)
+            cmdFields.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+            cmdFields.Parameters.AddWithValue("@SQSubTotalF", If(IsForeignDocument(), nudSubTotal.Value, 0D))
+            cmdFields.Parameters.AddWithValue("@SQVATF", If(IsForeignDocument(), nudVAT.Value, 0D))
+            For intField As Integer = 1 To 12
+                cmdFields.Parameters.AddWithValue("@SQField" & intField, Me.Controls.Find("cboField" & intField, True)(0).Text)
+            Next
+            cmdFields.ExecuteNonQuery()
             For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
                 If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
                 Dim cmdLine As New SqlCommand("INSERT INTO tblOrderDocPDT (strPartNumber, strLocation, decStockQtyRemain, strOrdPDocID, decLineTotExc, decLineTaxAmt, decBuyQty, decBuyQtyRemain, decLineTotExcF, decLineTaxAmtF, intLineNo, bitDiscountTax, strPartDesc, decStockQty, strCurrency, strBuyUnit, decPriceEaExc, intType, decEaIncTax, strTaxCode) VALUES (@SQPart, @SQLocation, @SQStockQty, @SQDocNumber, @SQTotExc, @SQTax, @SQBuyQty, @SQBuyQty, @SQTotExcF, @SQTaxF, @SQLine, 0, @SQDesc, @SQStockQty, @SQCurrency, @SQBuyUnit, @SQPriceExc, @SQType, @SQPrice, @SQTaxCode)", cn, trn)

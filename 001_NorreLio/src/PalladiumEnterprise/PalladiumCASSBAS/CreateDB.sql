@@ -7010,7 +7010,29 @@ CREATE TABLE [dbo].[tblOrderDocP] (
     [strStatusTypeCode] nvarchar(100) NULL,
     -- who a purchase requisition is bought from and its notes (001's ClPODocsForPOApproval)
     [strBoughtFrom] nvarchar(255) NULL,
-    [strAddInfo] nvarchar(max) NULL
+    [strAddInfo] nvarchar(max) NULL,
+    -- the document fields, foreign totals, discount, bookmark and weights frmPurchases' order
+    -- loader (LoadDocumentForConversion) reads
+    [strField1] nvarchar(100) NULL DEFAULT '',
+    [strField2] nvarchar(100) NULL DEFAULT '',
+    [strField3] nvarchar(100) NULL DEFAULT '',
+    [strField4] nvarchar(100) NULL DEFAULT '',
+    [strField5] nvarchar(100) NULL DEFAULT '',
+    [strField6] nvarchar(100) NULL DEFAULT '',
+    [strField7] nvarchar(100) NULL DEFAULT '',
+    [strField8] nvarchar(100) NULL DEFAULT '',
+    [strField9] nvarchar(100) NULL DEFAULT '',
+    [strField10] nvarchar(100) NULL DEFAULT '',
+    [strField11] nvarchar(100) NULL DEFAULT '',
+    [strField12] nvarchar(100) NULL DEFAULT '',
+    [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [bitBookmark] bit NULL DEFAULT 0,
+    [bitFQConvert] bit NULL DEFAULT 0,
+    [decNetItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [decNetVolumetricWeight] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
