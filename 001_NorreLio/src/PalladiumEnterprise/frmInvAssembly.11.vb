@@ -235,12 +235,12 @@ Partial Public Class frmInvAssembly
     ''' </summary>
     Private Sub Panel3_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
            Panel3.DragDrop, Panel2.DragDrop, Panel4.DragDrop
-        FileDragDrop(sender, e, strTempGuid, btnFiles)
+        clCommonFunctions.FileDragDrop(sender, e, strTempGuid, btnFiles)
     End Sub
 
     Private Sub Panel3_DragEnter(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles _
             Panel3.DragEnter, Panel2.DragEnter, Panel4.DragEnter
-        FileDragEnter(sender, e)
+        clCommonFunctions.FileDragEnter(sender, e)
     End Sub
 
     ''' <summary>

@@ -445,7 +445,7 @@ Partial Public Class frmInvAssembly : Inherits Form
                                             intSeqNum = clInvLotNumber.GetNumberPartFromCreatedLotNumber(li2(counter - 1).SerialNumber, intFormat)
                                             intSeqNum += 1
                                         End If
-                                        li2(counter).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intFormat, intSeqNum, Nothing)
+                                        li2(counter).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intFormat, intSeqNum)
                                     Next
                                 End If
                             End If
