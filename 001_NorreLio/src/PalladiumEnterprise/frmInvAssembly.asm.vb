@@ -128,5 +128,128 @@ Partial Public Class frmInvAssembly
         End Try
     End Function
 
+    Private Sub btnRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRecord.Click, mnuFileRecord.Click
+        flxComponent.FinishEditing()
+        flxAssembly.FinishEditing()
+        If CheckBinQtyandRowIds() = False Then Exit Sub
+        CalcTotals()
+        FileRecord()
+    End Sub
+
+    ''' <summary>
+    ''' Records the assembly as frmInvTransfer records a transfer: in one transaction the components
+    ''' (part 0, location 2, quantity 6, amount 10) leave stock and the assembled items come in
+    ''' through clInvEntry, one journal through clGLEntry carries the lines and credits the
+    ''' additional costs to the chosen account, and tblInvAsmDoc / tblInvAsmDocDT / tblInvAsmDocDTBin
+    ''' are written as LoadDocument reads them.
+    ''' </summary>
+    Private Sub FileRecord()
+        Dim tran As SqlTransaction = Nothing
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            tran = cn.BeginTransaction
+            Dim cmdExists As New SqlCommand("SELECT COUNT(*) FROM tblInvAsmDoc WHERE strAsmDocID = @SQDocID", cn, tran)
+            cmdExists.Parameters.AddWithValue("@SQDocID", lblDocNumber.Text)
+            Do While CInt(cmdExists.ExecuteScalar) > 0
+                lblDocNumber.Text = GetNextDocNumber(1)
+                cmdExists.Parameters("@SQDocID").Value = lblDocNumber.Text
+            Loop
+
+            Dim intDepartment As Integer = 0
+            If cboDepartment.SelectedIndex > 0 AndAlso PL_DepartmentsEnabled Then intDepartment = CInt(Mid$(cboDepartment.Text, 1, 4))
+            Dim InvEntry As New clInvEntry(tran, clInvEntry.InvEntryType.Adjustments, dtpBuildDate.Value, clInvEntry.eTIMSStockType.Adjustment)
+            Dim intLine As Integer = 0
+            For Each flx As C1FlexGrid In {flxComponent, flxAssembly}
+                Dim intSign As Integer = If(flx Is flxComponent, -1, 1)
+                Dim listBins As List(Of InvBinExt) = If(flx Is flxComponent, listInvBinExtComponentRowId, listInvBinExtAssembledRowId)
+                For i As Integer = 1 To flx.Rows.Count - 1
+                    If Len(CStr(flx(i, 0))) = 0 OrElse CDec(flx(i, 6)) = 0 Then Continue For
+                    intLine += 1
+                    InvEntry.Add(CStr(flx(i, 0)), CStr(flx(i, 2)), intSign * CDec(flx(i, 6)), intLine, True, intSign * CDec(flx(i, 10)))
+                    For Each entry As InvBinExt In listBins.Where(Function(x) x.intRowId = CInt(flx(i, 16)) AndAlso x.decIssueQty > 0)
+                        InvEntry.AddBinEntries(entry.strPartNumber, entry.strLocName, intSign * entry.decIssueQty, intLine, entry.lngBinId)
+                    Next
+                Next
+            Next
+            InvEntry.uCommitJournal(False, False)
+
+            If Not PL_NonIntegratedStock Then
+                With New clGLEntry(tran, dtpBuildDate.Value, PL_HomeCurrencyCode, 1, False)
+                    .CallingModule = clGLEntry.JournalModule.aecjm_InventoryAndServices
+                    .BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Misc
+                    .BankReconType = clGLEntry.BankReconTransModuleTypes.Inventory
+                    .CustVendGenInvID = CStr(InvEntry.InvTrackingID)
+                    .EntryType = clGLEntry.JournalEntryType.aecjet_InventoryAdjustments
+                    .PayType = clGLEntry.JournalEntryPayType.Unclassifed
+                    .Comment = txtComment.Text
+                    .Source = lblDocNumber.Text
+                    For i As Integer = 0 To InvEntry.EntriesCount - 1
+                        .AddEntry(InvEntry(i).RevenueAccount, InvEntry(i).AmountRevenue, InvEntry(i).AmountRevenueIsCredit, lblDocNumber.Text, intDepartment, 0D, "", False, "", 0D, False, False, "", False)
+                        .AddEntry(InvEntry(i).ExpenseAccount, InvEntry(i).AmountExp, InvEntry(i).AmountExpIsCredit, lblDocNumber.Text, intDepartment, 0D, "", False, "", 0D, False, False, "", False)
+                        .AddEntry(InvEntry(i).VarianceAccount, InvEntry(i).AmountVariance, InvEntry(i).AmountVarianceIsCredit, lblDocNumber.Text, intDepartment, 0D, "", False, "", 0D, False, False, "", False)
+                        .AddEntry(InvEntry(i).AssetAccount, InvEntry(i).AmountAsset, InvEntry(i).AmountAssetIsCredit, lblDocNumber.Text, intDepartment, 0D, "", False, "", 0D, False, False, "", False)
+                    Next
+                    If nudAddCosts.Value <> 0 Then .AddEntry(txtAcctNumber.Text, nudAddCosts.Value, True, lblDocNumber.Text, intDepartment, 0D, "", False, "", 0D, False, False, "", False)
+                    .uCommit(False, False, False, 0D)
+                    lngJournalID = .RETURNTransJournalNumber
+                End With
+            End If
+            InvEntry.uCommitInvTrans(lngJournalID, mEnums.PL_InvTrackingModuleTypes.Adjustment, lblDocNumber.Text, txtComment.Text)
+
+            Dim cmd As New SqlCommand("INSERT INTO tblInvAsmDoc (strAsmDocID, lngJourID, dteJournalDate, strComment, intAccount, decAddCost, decTotalCostCom, decTotalCostFin, intDept) " &
+                                      "VALUES (@SQDocID, @SQJour, @SQDate, @SQComment, @SQAccount, @SQAdd, @SQCom, @SQFin, @SQDept)", cn, tran)
+            cmd.Parameters.AddWithValue("@SQDocID", lblDocNumber.Text)
+            cmd.Parameters.AddWithValue("@SQJour", lngJournalID)
+            cmd.Parameters.AddWithValue("@SQDate", dtpBuildDate.Value)
+            cmd.Parameters.AddWithValue("@SQComment", txtComment.Text)
+            cmd.Parameters.AddWithValue("@SQAccount", txtAcctNumber.Text)
+            cmd.Parameters.AddWithValue("@SQAdd", nudAddCosts.Value)
+            cmd.Parameters.AddWithValue("@SQCom", nudComponentCosts.Value)
+            cmd.Parameters.AddWithValue("@SQFin", nudAssemblyCost.Value)
+            cmd.Parameters.AddWithValue("@SQDept", If(intDepartment = 0, CObj(DBNull.Value), intDepartment))
+            cmd.ExecuteNonQuery()
+            intLine = 0
+            For Each flx As C1FlexGrid In {flxComponent, flxAssembly}
+                Dim listBins As List(Of InvBinExt) = If(flx Is flxComponent, listInvBinExtComponentRowId, listInvBinExtAssembledRowId)
+                For i As Integer = 1 To flx.Rows.Count - 1
+                    If Len(CStr(flx(i, 0))) = 0 OrElse CDec(flx(i, 6)) = 0 Then Continue For
+                    intLine += 1
+                    Dim cmdLine As New SqlCommand("INSERT INTO tblInvAsmDocDT (strAsmDocID, intLineNo, bitComponents, strPartNumber, strLocName, decQty, decReqQty, decUnitCost, decAmount) " &
+                                                  "VALUES (@SQDocID, @SQLine, @SQComp, @SQPart, @SQLoc, @SQQty, @SQReq, @SQUnit, @SQAmount)", cn, tran)
+                    cmdLine.Parameters.AddWithValue("@SQDocID", lblDocNumber.Text)
+                    cmdLine.Parameters.AddWithValue("@SQLine", intLine)
+                    cmdLine.Parameters.AddWithValue("@SQComp", flx Is flxComponent)
+                    cmdLine.Parameters.AddWithValue("@SQPart", CStr(flx(i, 0)))
+                    cmdLine.Parameters.AddWithValue("@SQLoc", CStr(flx(i, 2)))
+                    cmdLine.Parameters.AddWithValue("@SQQty", CDec(flx(i, 6)))
+                    cmdLine.Parameters.AddWithValue("@SQReq", CDec(flx(i, 4)))
+                    cmdLine.Parameters.AddWithValue("@SQUnit", CDec(flx(i, 9)))
+                    cmdLine.Parameters.AddWithValue("@SQAmount", CDec(flx(i, 10)))
+                    cmdLine.ExecuteNonQuery()
+                    For Each entry As InvBinExt In listBins.Where(Function(x) x.intRowId = CInt(flx(i, 16)) AndAlso x.decIssueQty > 0)
+                        Dim cmdBin As New SqlCommand("INSERT INTO tblInvAsmDocDTBin (strAsmDocID, intLineNo, lngBinId, decQty) VALUES (@SQDocID, @SQLine, @SQBin, @SQQty)", cn, tran)
+                        cmdBin.Parameters.AddWithValue("@SQDocID", lblDocNumber.Text)
+                        cmdBin.Parameters.AddWithValue("@SQLine", intLine)
+                        cmdBin.Parameters.AddWithValue("@SQBin", entry.lngBinId)
+                        cmdBin.Parameters.AddWithValue("@SQQty", entry.decIssueQty)
+                        cmdBin.ExecuteNonQuery()
+                    Next
+                Next
+            Next
+            UpdateSerialNumbersIfRequired(tran)
+            tran.Commit()
+            LockDownAfterRecord()
+        Catch ex As Exception
+            Try
+                If tran IsNot Nothing Then tran.Rollback()
+            Catch : End Try
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch : End Try
+        End Try
+    End Sub
+
 End Class
 End Namespace

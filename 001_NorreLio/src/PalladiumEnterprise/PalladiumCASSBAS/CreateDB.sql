@@ -4368,7 +4368,12 @@ CREATE TABLE [dbo].[tblInvAsmDoc] (
     [intAccount] nvarchar(100) NULL,
     [strAsmDocID] nvarchar(100) NULL,
     [dteJournalDate] datetime NULL,
-    [strComment] nvarchar(max) NULL
+    [strComment] nvarchar(max) NULL,
+    [lngJourID] bigint NULL,
+    [decAddCost] decimal(19,4) NULL DEFAULT 0,
+    [decTotalCostCom] decimal(19,4) NULL DEFAULT 0,
+    [decTotalCostFin] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL
 )
 GO
 
