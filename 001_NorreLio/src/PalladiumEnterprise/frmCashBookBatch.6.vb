@@ -37,7 +37,42 @@ Partial Public Class frmCashBookBatch
         Finally
             If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
+        dtePickerStartDate = DateAdd(DateInterval.Month, -1, mSysVariables.dteSessionDate)
+        dtePickerEndDate = mSysVariables.dteCurrentYearEnds
         ClearForm()
+    End Sub
+
+    Private Sub frmCashBookBatch_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' The grids' AfterEdit skips its checks while the form closes.
+        Me.Tag = "Closing"
+    End Sub
+
+    Private Sub mnuFileClose_Click(sender As Object, e As EventArgs) Handles mnuFileClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnHome_Click(sender As Object, e As EventArgs) Handles btnHome.Click, mnuNavHome.Click
+        clCommon.BackToHome(Me)
+    End Sub
+
+    Private Sub cmdFind1_Click(sender As Object, e As EventArgs) Handles cmdFind1.Click
+        Dim frmLookup As New frmAccountPicker(frmAccountPicker.AcctToFind.Bank, False, True, "All Currencies", "", mEnums.PL_DepartmentReq.None, Date.MinValue, False, "", Nothing, False)
+        If frmLookup.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            txtAcct1.Text = frmLookup.strPickedAcctDeptString
+            txtDesc1.Text = frmLookup.strPickedAccountDesc
+        End If
+    End Sub
+
+    ''' <summary>The recorded batches (of the cash book's bank when opened from it) in the journal entry picker.</summary>
+    Private Sub btnOpen_Click(sender As Object, e As EventArgs) Handles btnOpen.Click, mnuFileOpen.Click
+        Dim frmJEPicker As New frmJournalEntryPicker(If(blnUsingCashBook, intCBAccount, ""))
+        frmJEPicker.blnReceiptPaymentJournal = True
+        frmJEPicker.dtePickerStartDate = dtePickerStartDate
+        frmJEPicker.dtePickerEndDate = dtePickerEndDate
+        Dim result As DialogResult = frmJEPicker.ShowDialog(Me)
+        dtePickerStartDate = frmJEPicker.dtpStart.Value
+        dtePickerEndDate = frmJEPicker.dtpEnd.Value
+        If result = Windows.Forms.DialogResult.OK Then LoadDocument(frmJEPicker.strPickedDocID)
     End Sub
 
     Private Sub ClearForm()

@@ -52,7 +52,15 @@ Namespace Forms
 
                     frm.btnNew.PerformClick()
                     Assert.Equal("JE-000000002", frm.txtDocNumber.Text)
-                    DialogPlay.Play(Sub() frm.LoadDocument("JE-000000001"), Function(dlg) False) ' as the ledger reports drill down
+                    ' Opened again through the journal entry picker (its LoadDocument is the ledger reports' drill-down).
+                    DialogPlay.Play(Sub() frm.btnOpen.PerformClick(),
+                        Function(dlg)
+                            Dim picker As frmJournalEntryPicker = TryCast(dlg, frmJournalEntryPicker)
+                            If picker Is Nothing OrElse picker.lvwJournalEntries.Items.Count = 0 Then Return picker IsNot Nothing
+                            picker.lvwJournalEntries.Items(0).Selected = True
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
                     Assert.Equal({"JE-000000001", "4000|100.00|S|115.00", "6000|40.00|40.00"},
                                  {frm.txtDocNumber.Text, String.Format("{0}|{1:0.00}|{2}|{3:0.00}", frm.flxReceipts(1, 1), frm.flxReceipts(1, 5), frm.flxReceipts(1, 6), frm.flxReceipts(1, 8)),
                                   String.Format("{0}|{1:0.00}|{2:0.00}", frm.flxPayments(1, 1), frm.flxPayments(1, 5), frm.flxPayments(1, 8))})
