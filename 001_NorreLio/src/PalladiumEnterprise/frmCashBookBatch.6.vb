@@ -472,27 +472,9 @@ Partial Public Class frmCashBookBatch
                 cboUpdateBank.SelectedIndex = CInt(rdr(5))
             End Using
             txtDocNumber.Text = DocumentNumber
-            flxReceipts.Rows.Count = 1
-            flxPayments.Rows.Count = 1
             Dim cmdDT As New SqlCommand("SELECT intType, intGLNumber, ISNULL(intDept, 0), strDesc, strLineReference, strLineComment, decLineTotExc, strTaxCode, decLineTaxAmt, decLineTotInc FROM tblJournalEntryDocCBDT WHERE strJEDocID = @SQDocID ORDER BY intType, intLineNo", cn)
             cmdDT.Parameters.AddWithValue("@SQDocID", DocumentNumber)
-            Using rdr As SqlDataReader = cmdDT.ExecuteReader()
-                Do While rdr.Read()
-                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(CInt(rdr(0)) = PL_ReceiptPaymentType.prReceipt, flxReceipts, flxPayments)
-                    Dim r As C1.Win.C1FlexGrid.Row = flx.Rows.Add()
-                    r(1) = mSysFunctions.GetAccountNumberForDisplay(CStr(rdr(1)), CInt(rdr(2)))
-                    For i As Integer = 2 To 8
-                        r(i) = If(IsDBNull(rdr(i + 1)), Nothing, rdr(i + 1))
-                    Next
-                    Dim oCodes As clTaxCodes = If(flx Is flxReceipts, oTaxCodesReceipts, oTaxCodesPayments)
-                    If Not oCodes.TaxNotSetup AndAlso Len(CStr(r(6))) > 0 Then
-                        Dim oTaxLine As New clTaxLine(oCodes, If(flx Is flxReceipts, oCustomerExemptions, oVendorExemptions), Nothing)
-                        oTaxLine.InputTaxCode = CStr(r(6))
-                        oTaxLine.InputLineAmount = CDec(r(5))
-                        r(9) = oTaxLine
-                    End If
-                Loop
-            End Using
+            FillLines(cmdDT)
             lngAdjJournalID = lngJournalID
             dteAdjJournalDate = dtpDate.Value.Date
         Catch ex As Exception
@@ -503,6 +485,65 @@ Partial Public Class frmCashBookBatch
         End Try
         CalcTotal()
         LockDownAfterRecord()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the receipts and payments grids from intType, intGLNumber, intDept, strDesc, reference,
+    ''' comment, amount, tax code, tax and total, rebuilding each line's tax object.
+    ''' </summary>
+    Private Sub FillLines(ByVal cmdDT As SqlCommand)
+        flxReceipts.Rows.Count = 1
+        flxPayments.Rows.Count = 1
+        Using rdr As SqlDataReader = cmdDT.ExecuteReader()
+            Do While rdr.Read()
+                Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(CInt(rdr(0)) = PL_ReceiptPaymentType.prReceipt, flxReceipts, flxPayments)
+                Dim r As C1.Win.C1FlexGrid.Row = flx.Rows.Add()
+                r(1) = mSysFunctions.GetAccountNumberForDisplay(CStr(rdr(1)), CInt(rdr(2)))
+                For i As Integer = 2 To 8
+                    r(i) = If(IsDBNull(rdr(i + 1)), Nothing, rdr(i + 1))
+                Next
+                Dim oCodes As clTaxCodes = If(flx Is flxReceipts, oTaxCodesReceipts, oTaxCodesPayments)
+                If Not oCodes.TaxNotSetup AndAlso Len(CStr(r(6))) > 0 Then
+                    Dim oTaxLine As New clTaxLine(oCodes, If(flx Is flxReceipts, oCustomerExemptions, oVendorExemptions), Nothing)
+                    oTaxLine.InputTaxCode = CStr(r(6))
+                    oTaxLine.InputLineAmount = CDec(r(5))
+                    r(9) = oTaxLine
+                End If
+            Loop
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A recurring batch saved by btnSave_Click (tblJournalEntryDocCBRE / CBREDT) recalled as a new
+    ''' batch, ready to be recorded under the next number.
+    ''' </summary>
+    Private Sub btnRecall_Click(sender As Object, e As EventArgs) Handles btnRecall.Click, mnuFileRecall.Click
+        Dim oRE As New frmJournalEntryREPicker(False)
+        oRE.blnReceiptPaymentJournal = True
+        If oRE.ShowDialog(Me) <> Windows.Forms.DialogResult.OK OrElse Len(oRE.strPickedREName) = 0 Then Exit Sub
+        ClearForm()
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cmd As New SqlCommand("SELECT intGLNumber, strDesc, strComment, ISNULL(intUpdateBank, 0) FROM tblJournalEntryDocCBRE WHERE strREName = @SQstrREName", cn)
+            cmd.Parameters.AddWithValue("@SQstrREName", oRE.strPickedREName)
+            Using rdr As SqlDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Exit Sub
+                txtAcct1.Text = CStr(rdr(0))
+                txtDesc1.Text = CStr(If(IsDBNull(rdr(1)), "", rdr(1)))
+                txtComment.Text = CStr(If(IsDBNull(rdr(2)), "", rdr(2)))
+                cboUpdateBank.SelectedIndex = Math.Max(0, CInt(rdr(3)))
+            End Using
+            Dim cmdDT As New SqlCommand("SELECT intType, intGLNumber, ISNULL(intDept, 0), strDesc, strLineReference, strLineComment, decLineTotExc, strTaxCode, decLineTaxAmt, decLineTotInc FROM tblJournalEntryDocCBREDT WHERE strREName = @SQstrREName", cn)
+            cmdDT.Parameters.AddWithValue("@SQstrREName", oRE.strPickedREName)
+            FillLines(cmdDT)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        ValidateGridAddNewIfNeededReceipts()
+        ValidateGridAddNewIfNeededPayments()
+        CalcTotal()
     End Sub
 
 End Class

@@ -50,6 +50,15 @@ Namespace Forms
                     Assert.False(frm.btnRecord.Enabled) ' locked after recording
                     Assert.Equal("JE-000000001", frm.txtDocNumber.Text)
 
+                    ' Kept as a recurring batch, recalled below.
+                    DialogPlay.Play(Sub() frm.btnSave.PerformClick(),
+                        Function(dlg)
+                            Dim picker As frmJournalEntryREPicker = TryCast(dlg, frmJournalEntryREPicker)
+                            If picker Is Nothing Then Return False
+                            picker.txtName.Text = "Monthly"
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
                     frm.btnNew.PerformClick()
                     Assert.Equal("JE-000000002", frm.txtDocNumber.Text)
                     ' Opened again through the journal entry picker (its LoadDocument is the ledger reports' drill-down).
@@ -64,6 +73,17 @@ Namespace Forms
                     Assert.Equal({"JE-000000001", "4000|100.00|S|115.00", "6000|40.00|40.00"},
                                  {frm.txtDocNumber.Text, String.Format("{0}|{1:0.00}|{2}|{3:0.00}", frm.flxReceipts(1, 1), frm.flxReceipts(1, 5), frm.flxReceipts(1, 6), frm.flxReceipts(1, 8)),
                                   String.Format("{0}|{1:0.00}|{2:0.00}", frm.flxPayments(1, 1), frm.flxPayments(1, 5), frm.flxPayments(1, 8))})
+
+                    DialogPlay.Play(Sub() frm.btnRecall.PerformClick(),
+                        Function(dlg)
+                            Dim picker As frmJournalEntryREPicker = TryCast(dlg, frmJournalEntryREPicker)
+                            If picker Is Nothing OrElse picker.lvwJournalEntries.Items.Count = 0 Then Return picker IsNot Nothing
+                            picker.lvwJournalEntries.Items(0).Selected = True
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.True(frm.btnRecord.Enabled) ' a new batch, to be recorded under the next number
+                    Assert.Equal({"JE-000000002", "115.00", "40.00"}, {frm.txtDocNumber.Text, frm.nudDebits.Value.ToString("0.00"), frm.nudCredits.Value.ToString("0.00")})
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
