@@ -546,5 +546,64 @@ Partial Public Class frmCashBookBatch
         CalcTotal()
     End Sub
 
+    Private Sub btnRecord_EnabledChanged(sender As Object, e As EventArgs) Handles btnRecord.EnabledChanged
+        mnuFileRecord.Enabled = btnRecord.Enabled
+    End Sub
+
+    Private Sub btnAdjust_EnabledChanged(sender As Object, e As EventArgs) Handles btnAdjust.EnabledChanged
+        mnuEditAdjust.Enabled = btnAdjust.Enabled
+    End Sub
+
+    ''' <summary>The batch before (or after) the one on screen, by number, as the deposit slips step through theirs.</summary>
+    Private Sub mnuNavPreviousNumber_Click(sender As Object, e As EventArgs) Handles mnuNavPreviousNumber.Click, btnPrev.Click, mnuNavNextNumber.Click, btnNext.Click
+        Dim blnNext As Boolean = sender Is btnNext OrElse sender Is mnuNavNextNumber
+        Dim strDocNumber As Object
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cmdSQL As New SqlCommand(If(blnNext, "SELECT MIN(strJEDocID) FROM tblJournalEntryDocCB WHERE strJEDocID > @SQDocNumber", "SELECT MAX(strJEDocID) FROM tblJournalEntryDocCB WHERE strJEDocID < @SQDocNumber"), cn)
+            cmdSQL.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
+            strDocNumber = cmdSQL.ExecuteScalar()
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        If strDocNumber Is Nothing OrElse IsDBNull(strDocNumber) Then
+            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            LoadDocument(CStr(strDocNumber))
+        End If
+    End Sub
+
+    Private Sub DeleteRowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteRowToolStripMenuItem.Click
+        ' Tab 0 holds payments, as InsertRowAboveToolStripMenuItem_Click reads it.
+        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(TabControl1.SelectedIndex = 0, flxPayments, flxReceipts)
+        If Not flx.AllowEditing OrElse flx.Row < 1 Then Exit Sub
+        blnDTLinesChanged = True
+        flx.Rows.Remove(flx.Row)
+        ValidateGridAddNewIfNeeded(flx)
+        CalcTotal()
+    End Sub
+
+    Private Sub flxReceipts_AfterDeleteRow(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxReceipts.AfterDeleteRow
+        ValidateGridAddNewIfNeededReceipts()
+        CalcTotal()
+    End Sub
+
+    Private Sub flxReceipts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flxReceipts.KeyDown
+        ' Enter in the account column opens the account picker, as in the payments grid.
+        If flxReceipts.Selection.c1 = 1 AndAlso Not flxReceipts.Selection.ContainsRow(0) AndAlso e.KeyCode = Windows.Forms.Keys.Enter Then
+            e.SuppressKeyPress = True
+            flxReceipts.FinishEditing(True)
+            flxReceipts_CellButtonClick(Nothing, New C1.Win.C1FlexGrid.RowColEventArgs(flxReceipts.Selection.r1, 1))
+        End If
+    End Sub
+
+    ''' <summary>As flxReceipts_BeforeEdit: nothing past the description before an account, and tax only with tax set up.</summary>
+    Private Sub flxPayments_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxPayments.BeforeEdit
+        If e.Row = 0 Then Exit Sub
+        If e.Col > 2 AndAlso (Len(CStr(flxPayments(e.Row, 1))) = 0 OrElse Len(CStr(flxPayments(e.Row, 2))) = 0) Then e.Cancel = True
+        If e.Col = 6 AndAlso oTaxCodesPayments.TaxNotSetup Then e.Cancel = True
+        If e.Col = 7 AndAlso (oTaxCodesPayments.TaxNotSetup OrElse Len(CStr(flxPayments(e.Row, 6))) = 0) Then e.Cancel = True
+    End Sub
+
 End Class
 End Namespace
