@@ -2193,7 +2193,7 @@ namespace Palladium.Common.Enums
         WSInvoice = 107,
         WSJobCard = 108,
         WSQuote = 109,
-        INVOICE = 0,
+        INVOICE = Invoice,
     }
 
     public enum Warning
