@@ -184,7 +184,8 @@ Partial Public Class frmSalesInterest
                 frmInv.Show()
                 mSystemVariables.PL_InterestBillingInProgress = True
                 Try
-                    frmInv.cboPayment.SelectedIndex = 0
+                    ' Interest is charged to the customer's account: the sales form's account tender.
+                    frmInv.cboPayment.SelectedItem = frmInv.strOnAccount
                     frmInv.txtCustNumber.Text = strCust
                     frmInv.SetCustomer(False, chkIgnoreCreditLimit.Checked, True)
                     If Len(frmInv.txtCustNumber.Text) = 0 Then

@@ -32,6 +32,8 @@ Namespace Forms
                         "VALUES (1, 'Blue Bay Traders', '2026-06-01', '2026-06-01', 'Administrator', 'INV-000000001', '', '', 1, 115, 0, 'ZAR', 0, 1, 0, 0, 0, '2026-06-01', '2026-07-01')")
             batches.Add("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 115, 1, 0, 0, 0, 115)")
             batches.Add("UPDATE tblCustomers SET decBalDue = 115, decIntRate = 18, strTerm = '30 Days' WHERE strCustName = 'Blue Bay Traders'")
+            ' The account tender the interest invoice is charged to.
+            batches.Add("INSERT INTO tblTenderTypes (strName, strDescription, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder) VALUES ('On Account', 'On Account', 0, 1, 1, 2)")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
