@@ -1,0 +1,39 @@
+Imports CrystalDecisions.CrystalReports.Engine
+
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' The production schedule report (crInvProductionSchedule.rpt, which frmInvProductionJob prints and
+''' previews from dsInvProductionSchedule with the CoName, StartDate and EndDate parameters), in the form of the other cr* report
+''' classes. The .rpt is not here, so loading it fails and the form's own error handling shows it.
+''' </summary>
+Public Class crInvProductionSchedule
+    Inherits ReportClass
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "crInvProductionSchedule.rpt"
+        End Get
+        Set(ByVal value As String)
+            ' Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+            ' Do nothing
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "NorreLio.PalladiumEnterprise.crInvProductionSchedule.rpt"
+        End Get
+        Set(ByVal value As String)
+            ' Do nothing
+        End Set
+    End Property
+End Class
+End Namespace
