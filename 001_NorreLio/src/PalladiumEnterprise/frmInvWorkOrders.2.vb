@@ -17,7 +17,7 @@ Partial Public Class frmInvWorkOrders
         Try
             ' This refreshes the paperclip icon whenever the form regains focus, for example after
             ' the file browser closes.
-            General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
         Catch ex As Exception
             InteropHelper.LogError(ex)
         End Try
@@ -51,11 +51,11 @@ Partial Public Class frmInvWorkOrders
             ' same key belongs to a recorded order, so its files are kept.
             If btnRecord.Enabled And Not blnAdjust Then
                 Dim dataAccess As New DAL(mSysVariables.PL_CurrentConnectionString)
-                Dim d As New Document
+                Dim d As New Global.Palladium.DAL.Document
                 ' Attachments are stored under strTempGuid as the document number, the same key
                 ' that btnFiles, drag-drop and the paperclip refresh use.
                 d.strDocumentNumber = strTempGuid
-                Dim lstDocs As List(Of Document) = dataAccess.Documents_Search(d)
+                Dim lstDocs As List(Of Global.Palladium.DAL.Document) = dataAccess.Documents_Search(d)
                 For Each d In lstDocs
                     dataAccess.Documents_Delete(d.lngDocumentID)
                 Next
@@ -148,7 +148,7 @@ Partial Public Class frmInvWorkOrders
                 dtePickerEndDate = pick.dtpEnd.Value
                 LoadDocument(pick.strPickedDocNumber)
                 'check for files
-                General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
+                Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
 
             Else
                 dtePickerStartDate = pick.dtpStart.Value
@@ -175,7 +175,7 @@ Partial Public Class frmInvWorkOrders
             If Not Me.ClearForm(False) Then Exit Sub
             LoadDocument(strNewID)
             'check for files
-            General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
         Catch
             MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
@@ -202,7 +202,7 @@ Partial Public Class frmInvWorkOrders
             strNewID = cm.ExecuteScalar
             If Not Me.ClearForm(False) Then Exit Sub
             LoadDocument(strNewID)
-            General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
+            Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Resources.Paperclip.ToBitmap, My.Resources.Resources.PaperclipHot.ToBitmap)
 
         Catch
             MessageBox.Show("No further " & Me.Text & " documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
