@@ -782,10 +782,10 @@ Public Class ucRptGLGeneralDpt
             For i As Integer = 0 To aReportExport.Sections(intSectionIndex).Controls.Count - 1 Step 1
                 ' Only controls whose type name is exactly TextBox or Label are changed.
                 If aReportExport.Sections(intSectionIndex).Controls(i).[GetType]().Name = "TextBox" Then
-                    CType(aReportExport.Sections(intSectionIndex).Controls(i), GrapeCity.ActiveReports.SectionReportModel.TextBox).WrapMode = Document.Section.WrapMode.NoWrap
+                    CType(aReportExport.Sections(intSectionIndex).Controls(i), GrapeCity.ActiveReports.SectionReportModel.TextBox).WrapMode = GrapeCity.ActiveReports.Document.Section.WrapMode.NoWrap
                 End If
                 If aReportExport.Sections(intSectionIndex).Controls(i).[GetType]().Name = "Label" Then
-                    CType(aReportExport.Sections(intSectionIndex).Controls(i), GrapeCity.ActiveReports.SectionReportModel.Label).WrapMode = Document.Section.WrapMode.NoWrap
+                    CType(aReportExport.Sections(intSectionIndex).Controls(i), GrapeCity.ActiveReports.SectionReportModel.Label).WrapMode = GrapeCity.ActiveReports.Document.Section.WrapMode.NoWrap
                 End If
             Next
         Next

@@ -31,7 +31,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
     Private decRate As Decimal = 1
     Dim lstComboboxCurrencyIncomeMulti As New List(Of clsComboboxCurrencyIncomeMulti)
     Dim lstComboboxHistoryIncomeMulti As New List(Of clsComboboxHistoryIncomeMulti)
-    Public WithEvents aReport As Document.PageDocument
+    Public WithEvents aReport As GrapeCity.ActiveReports.Document.PageDocument
     Dim myDataSet As New dsIncomeMulti
     Public IsRedo As Boolean = False
     Dim objDal As Global.Palladium.DAL.DAL
@@ -41,7 +41,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
     ''' This counts RemovePageHeader calls and is reset to 0 by LoadReportToExport.
     ''' </summary>
     Dim reportPageCount As Integer = 0
-    Public WithEvents aReportExport As Document.PageDocument
+    Public WithEvents aReportExport As GrapeCity.ActiveReports.Document.PageDocument
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
 
@@ -540,7 +540,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
             ' executable. The file is read again on every run.
             Dim reportDefinition = New FileInfo(System.Windows.Forms.Application.StartupPath & "\arIncomeMulti.rdlx")
             Dim pgReport = New PageReport(reportDefinition)
-            aReport = New Document.PageDocument(pgReport)
+            aReport = New GrapeCity.ActiveReports.Document.PageDocument(pgReport)
 
             Dim parameter As GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue = New GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue()
             parameter.Value = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
@@ -790,7 +790,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
         Dim strCriteria As String = ""
         Dim reportDefinition = New FileInfo(System.Windows.Forms.Application.StartupPath & "\arIncomeMulti.rdlx")
         Dim pgReport = New PageReport(reportDefinition)
-        aReportExport = New Document.PageDocument(pgReport)
+        aReportExport = New GrapeCity.ActiveReports.Document.PageDocument(pgReport)
 
         Dim parameter As GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue = New GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue()
         parameter.Value = NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName
@@ -850,12 +850,12 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
         ' on every call. sender must be a PageDocument.
         reportPageCount += 1
         If reportPageCount > 1 Then
-            TryCast(sender, Document.PageDocument).PageReport.Report.PageHeader.ReportItems("CoName1").Visibility.Hidden = True
-            TryCast(sender, Document.PageDocument).PageReport.Report.PageHeader.ReportItems("Text6").Visibility.Hidden = True
+            TryCast(sender, GrapeCity.ActiveReports.Document.PageDocument).PageReport.Report.PageHeader.ReportItems("CoName1").Visibility.Hidden = True
+            TryCast(sender, GrapeCity.ActiveReports.Document.PageDocument).PageReport.Report.PageHeader.ReportItems("Text6").Visibility.Hidden = True
         End If
-        TryCast(sender, Document.PageDocument).PageReport.Report.PageHeader.ReportItems("PageNofM1").Visibility.Hidden = True
-        TryCast(sender, Document.PageDocument).PageReport.Report.PageFooter.ReportItems("Text2").Visibility.Hidden = True
-        TryCast(sender, Document.PageDocument).PageReport.Report.PageFooter.ReportItems("Text14").Visibility.Hidden = True
+        TryCast(sender, GrapeCity.ActiveReports.Document.PageDocument).PageReport.Report.PageHeader.ReportItems("PageNofM1").Visibility.Hidden = True
+        TryCast(sender, GrapeCity.ActiveReports.Document.PageDocument).PageReport.Report.PageFooter.ReportItems("Text2").Visibility.Hidden = True
+        TryCast(sender, GrapeCity.ActiveReports.Document.PageDocument).PageReport.Report.PageFooter.ReportItems("Text14").Visibility.Hidden = True
     End Sub
 
 End Class
