@@ -20382,7 +20382,7 @@ END
 GO
 
 -- Income statement across departments: each income statement account with each department that
--- carries it, read by position: account, department, description, type, opening balance.
+-- carries it, read by position: account, department, description, type, opening balance, class.
 CREATE PROCEDURE [dbo].[SPRptListIncomeDeptCLoadQuery_1]
     @SQuidYearID uniqueidentifier = NULL,
     @optCurrentYear_IsChecked bit = 1,
@@ -20395,7 +20395,7 @@ BEGIN
     CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
     CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
     EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
-    SELECT a.[intGLNumber], d.[intDept], a.[strDesc], a.[intAccType], CAST(d.[decOpenBalance] AS decimal(19,4)) AS [decOpenBalance]
+    SELECT a.[intGLNumber], d.[intDept], a.[strDesc], a.[intAccType], CAST(d.[decOpenBalance] AS decimal(19,4)) AS [decOpenBalance], a.[intAccClass]
     FROM #a a INNER JOIN #ad d ON d.[intGLNumber] = a.[intGLNumber]
     WHERE a.[intAccType] >= 4
     ORDER BY a.[intAccType], a.[intGLNumber], d.[intDept];
