@@ -38,6 +38,8 @@ Namespace NorreLio.PalladiumEnterprise
         Friend PL_ReportImageHeight As Integer = 120
         Friend PL_MinDate As Date = New Date(1900, 1, 1)
         Friend PL_MaxDate As Date = New Date(9998, 12, 31)
+        ''' <summary>The date mask of the WPF report setups' date boxes (x:Static), as their sibling setups write it.</summary>
+        Public DateEditFormat As String = "dd-MMM-yyyy"
 
 #End Region
 

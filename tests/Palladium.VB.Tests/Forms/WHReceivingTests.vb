@@ -30,7 +30,7 @@ Namespace Forms
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
             batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)")
             batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
-            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2100', 'Goods Received', 2, 0, 1, 1)")
+            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)")
             batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
             batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 5, 100, 0)")
             batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)")
@@ -76,9 +76,9 @@ Namespace Forms
                 Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
                 ' 5 in at 12.00 each, into the default bin; the order has nothing left and is cleared.
                 Assert.Equal("15.0000|160.0000|15.0000", value("SELECT CAST(e.decOnHand AS varchar) + '|' + CAST(e.decValue AS varchar) + '|' + CAST(b.decOnHand AS varchar) FROM tblInvExt e JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber AND b.strLocName = e.strLocName WHERE e.strPartNumber = 'WIDGET' AND e.strLocName = 'MAIN'"))
-                Assert.Equal("0.0000|True", value("SELECT CAST(d.decBuyQtyRemain AS varchar) + '|' + CAST(CAST(h.bitCleared AS bit) AS varchar) FROM tblOrderDocPDT d JOIN tblOrderDocP h ON h.strOrdPDocID = d.strOrdPDocID"))
+                Assert.Equal("0.0000|1", value("SELECT CAST(d.decBuyQtyRemain AS varchar) + '|' + CAST(CAST(h.bitCleared AS bit) AS varchar) FROM tblOrderDocPDT d JOIN tblOrderDocP h ON h.strOrdPDocID = d.strOrdPDocID"))
                 Assert.Equal("5.0000|5.0000|1", value("SELECT CAST(decBuyGRVQtyRemain AS varchar) + '|' + CAST(decStockGRVQtyRemain AS varchar) + '|' + (SELECT CAST(COUNT(*) AS varchar) FROM tblOrderDocPGDTBin) FROM tblOrderDocPGDT WHERE strOrdPGDocID = 'GR-000000001'"))
-                Assert.Equal("60.00|-60.00", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '2100' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
+                Assert.Equal("60.00|-60.00", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '2150' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
                 Assert.Equal("1", value("SELECT CAST(lngGVNumber AS varchar) FROM tblLastIDs"))
             End Using
         End Sub
