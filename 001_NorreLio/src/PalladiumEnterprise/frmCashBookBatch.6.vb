@@ -37,7 +37,42 @@ Partial Public Class frmCashBookBatch
         Finally
             If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
+        dtePickerStartDate = DateAdd(DateInterval.Month, -1, mSysVariables.dteSessionDate)
+        dtePickerEndDate = mSysVariables.dteCurrentYearEnds
         ClearForm()
+    End Sub
+
+    Private Sub frmCashBookBatch_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' The grids' AfterEdit skips its checks while the form closes.
+        Me.Tag = "Closing"
+    End Sub
+
+    Private Sub mnuFileClose_Click(sender As Object, e As EventArgs) Handles mnuFileClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnHome_Click(sender As Object, e As EventArgs) Handles btnHome.Click, mnuNavHome.Click
+        clCommon.BackToHome(Me)
+    End Sub
+
+    Private Sub cmdFind1_Click(sender As Object, e As EventArgs) Handles cmdFind1.Click
+        Dim frmLookup As New frmAccountPicker(frmAccountPicker.AcctToFind.Bank, False, True, "All Currencies", "", mEnums.PL_DepartmentReq.None, Date.MinValue, False, "", Nothing, False)
+        If frmLookup.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            txtAcct1.Text = frmLookup.strPickedAcctDeptString
+            txtDesc1.Text = frmLookup.strPickedAccountDesc
+        End If
+    End Sub
+
+    ''' <summary>The recorded batches (of the cash book's bank when opened from it) in the journal entry picker.</summary>
+    Private Sub btnOpen_Click(sender As Object, e As EventArgs) Handles btnOpen.Click, mnuFileOpen.Click
+        Dim frmJEPicker As New frmJournalEntryPicker(If(blnUsingCashBook, intCBAccount, ""))
+        frmJEPicker.blnReceiptPaymentJournal = True
+        frmJEPicker.dtePickerStartDate = dtePickerStartDate
+        frmJEPicker.dtePickerEndDate = dtePickerEndDate
+        Dim result As DialogResult = frmJEPicker.ShowDialog(Me)
+        dtePickerStartDate = frmJEPicker.dtpStart.Value
+        dtePickerEndDate = frmJEPicker.dtpEnd.Value
+        If result = Windows.Forms.DialogResult.OK Then LoadDocument(frmJEPicker.strPickedDocID)
     End Sub
 
     Private Sub ClearForm()
@@ -437,27 +472,9 @@ Partial Public Class frmCashBookBatch
                 cboUpdateBank.SelectedIndex = CInt(rdr(5))
             End Using
             txtDocNumber.Text = DocumentNumber
-            flxReceipts.Rows.Count = 1
-            flxPayments.Rows.Count = 1
             Dim cmdDT As New SqlCommand("SELECT intType, intGLNumber, ISNULL(intDept, 0), strDesc, strLineReference, strLineComment, decLineTotExc, strTaxCode, decLineTaxAmt, decLineTotInc FROM tblJournalEntryDocCBDT WHERE strJEDocID = @SQDocID ORDER BY intType, intLineNo", cn)
             cmdDT.Parameters.AddWithValue("@SQDocID", DocumentNumber)
-            Using rdr As SqlDataReader = cmdDT.ExecuteReader()
-                Do While rdr.Read()
-                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(CInt(rdr(0)) = PL_ReceiptPaymentType.prReceipt, flxReceipts, flxPayments)
-                    Dim r As C1.Win.C1FlexGrid.Row = flx.Rows.Add()
-                    r(1) = mSysFunctions.GetAccountNumberForDisplay(CStr(rdr(1)), CInt(rdr(2)))
-                    For i As Integer = 2 To 8
-                        r(i) = If(IsDBNull(rdr(i + 1)), Nothing, rdr(i + 1))
-                    Next
-                    Dim oCodes As clTaxCodes = If(flx Is flxReceipts, oTaxCodesReceipts, oTaxCodesPayments)
-                    If Not oCodes.TaxNotSetup AndAlso Len(CStr(r(6))) > 0 Then
-                        Dim oTaxLine As New clTaxLine(oCodes, If(flx Is flxReceipts, oCustomerExemptions, oVendorExemptions), Nothing)
-                        oTaxLine.InputTaxCode = CStr(r(6))
-                        oTaxLine.InputLineAmount = CDec(r(5))
-                        r(9) = oTaxLine
-                    End If
-                Loop
-            End Using
+            FillLines(cmdDT)
             lngAdjJournalID = lngJournalID
             dteAdjJournalDate = dtpDate.Value.Date
         Catch ex As Exception
@@ -468,6 +485,124 @@ Partial Public Class frmCashBookBatch
         End Try
         CalcTotal()
         LockDownAfterRecord()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the receipts and payments grids from intType, intGLNumber, intDept, strDesc, reference,
+    ''' comment, amount, tax code, tax and total, rebuilding each line's tax object.
+    ''' </summary>
+    Private Sub FillLines(ByVal cmdDT As SqlCommand)
+        flxReceipts.Rows.Count = 1
+        flxPayments.Rows.Count = 1
+        Using rdr As SqlDataReader = cmdDT.ExecuteReader()
+            Do While rdr.Read()
+                Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(CInt(rdr(0)) = PL_ReceiptPaymentType.prReceipt, flxReceipts, flxPayments)
+                Dim r As C1.Win.C1FlexGrid.Row = flx.Rows.Add()
+                r(1) = mSysFunctions.GetAccountNumberForDisplay(CStr(rdr(1)), CInt(rdr(2)))
+                For i As Integer = 2 To 8
+                    r(i) = If(IsDBNull(rdr(i + 1)), Nothing, rdr(i + 1))
+                Next
+                Dim oCodes As clTaxCodes = If(flx Is flxReceipts, oTaxCodesReceipts, oTaxCodesPayments)
+                If Not oCodes.TaxNotSetup AndAlso Len(CStr(r(6))) > 0 Then
+                    Dim oTaxLine As New clTaxLine(oCodes, If(flx Is flxReceipts, oCustomerExemptions, oVendorExemptions), Nothing)
+                    oTaxLine.InputTaxCode = CStr(r(6))
+                    oTaxLine.InputLineAmount = CDec(r(5))
+                    r(9) = oTaxLine
+                End If
+            Loop
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A recurring batch saved by btnSave_Click (tblJournalEntryDocCBRE / CBREDT) recalled as a new
+    ''' batch, ready to be recorded under the next number.
+    ''' </summary>
+    Private Sub btnRecall_Click(sender As Object, e As EventArgs) Handles btnRecall.Click, mnuFileRecall.Click
+        Dim oRE As New frmJournalEntryREPicker(False)
+        oRE.blnReceiptPaymentJournal = True
+        If oRE.ShowDialog(Me) <> Windows.Forms.DialogResult.OK OrElse Len(oRE.strPickedREName) = 0 Then Exit Sub
+        ClearForm()
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cmd As New SqlCommand("SELECT intGLNumber, strDesc, strComment, ISNULL(intUpdateBank, 0) FROM tblJournalEntryDocCBRE WHERE strREName = @SQstrREName", cn)
+            cmd.Parameters.AddWithValue("@SQstrREName", oRE.strPickedREName)
+            Using rdr As SqlDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Exit Sub
+                txtAcct1.Text = CStr(rdr(0))
+                txtDesc1.Text = CStr(If(IsDBNull(rdr(1)), "", rdr(1)))
+                txtComment.Text = CStr(If(IsDBNull(rdr(2)), "", rdr(2)))
+                cboUpdateBank.SelectedIndex = Math.Max(0, CInt(rdr(3)))
+            End Using
+            Dim cmdDT As New SqlCommand("SELECT intType, intGLNumber, ISNULL(intDept, 0), strDesc, strLineReference, strLineComment, decLineTotExc, strTaxCode, decLineTaxAmt, decLineTotInc FROM tblJournalEntryDocCBREDT WHERE strREName = @SQstrREName", cn)
+            cmdDT.Parameters.AddWithValue("@SQstrREName", oRE.strPickedREName)
+            FillLines(cmdDT)
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        ValidateGridAddNewIfNeededReceipts()
+        ValidateGridAddNewIfNeededPayments()
+        CalcTotal()
+    End Sub
+
+    Private Sub btnRecord_EnabledChanged(sender As Object, e As EventArgs) Handles btnRecord.EnabledChanged
+        mnuFileRecord.Enabled = btnRecord.Enabled
+    End Sub
+
+    Private Sub btnAdjust_EnabledChanged(sender As Object, e As EventArgs) Handles btnAdjust.EnabledChanged
+        mnuEditAdjust.Enabled = btnAdjust.Enabled
+    End Sub
+
+    ''' <summary>The batch before (or after) the one on screen, by number, as the deposit slips step through theirs.</summary>
+    Private Sub mnuNavPreviousNumber_Click(sender As Object, e As EventArgs) Handles mnuNavPreviousNumber.Click, btnPrev.Click, mnuNavNextNumber.Click, btnNext.Click
+        Dim blnNext As Boolean = sender Is btnNext OrElse sender Is mnuNavNextNumber
+        Dim strDocNumber As Object
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cmdSQL As New SqlCommand(If(blnNext, "SELECT MIN(strJEDocID) FROM tblJournalEntryDocCB WHERE strJEDocID > @SQDocNumber", "SELECT MAX(strJEDocID) FROM tblJournalEntryDocCB WHERE strJEDocID < @SQDocNumber"), cn)
+            cmdSQL.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
+            strDocNumber = cmdSQL.ExecuteScalar()
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        If strDocNumber Is Nothing OrElse IsDBNull(strDocNumber) Then
+            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            LoadDocument(CStr(strDocNumber))
+        End If
+    End Sub
+
+    Private Sub DeleteRowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteRowToolStripMenuItem.Click
+        ' Tab 0 holds payments, as InsertRowAboveToolStripMenuItem_Click reads it.
+        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(TabControl1.SelectedIndex = 0, flxPayments, flxReceipts)
+        If Not flx.AllowEditing OrElse flx.Row < 1 Then Exit Sub
+        blnDTLinesChanged = True
+        flx.Rows.Remove(flx.Row)
+        ValidateGridAddNewIfNeeded(flx)
+        CalcTotal()
+    End Sub
+
+    Private Sub flxReceipts_AfterDeleteRow(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxReceipts.AfterDeleteRow
+        ValidateGridAddNewIfNeededReceipts()
+        CalcTotal()
+    End Sub
+
+    Private Sub flxReceipts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles flxReceipts.KeyDown
+        ' Enter in the account column opens the account picker, as in the payments grid.
+        If flxReceipts.Selection.c1 = 1 AndAlso Not flxReceipts.Selection.ContainsRow(0) AndAlso e.KeyCode = Windows.Forms.Keys.Enter Then
+            e.SuppressKeyPress = True
+            flxReceipts.FinishEditing(True)
+            flxReceipts_CellButtonClick(Nothing, New C1.Win.C1FlexGrid.RowColEventArgs(flxReceipts.Selection.r1, 1))
+        End If
+    End Sub
+
+    ''' <summary>As flxReceipts_BeforeEdit: nothing past the description before an account, and tax only with tax set up.</summary>
+    Private Sub flxPayments_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxPayments.BeforeEdit
+        If e.Row = 0 Then Exit Sub
+        If e.Col > 2 AndAlso (Len(CStr(flxPayments(e.Row, 1))) = 0 OrElse Len(CStr(flxPayments(e.Row, 2))) = 0) Then e.Cancel = True
+        If e.Col = 6 AndAlso oTaxCodesPayments.TaxNotSetup Then e.Cancel = True
+        If e.Col = 7 AndAlso (oTaxCodesPayments.TaxNotSetup OrElse Len(CStr(flxPayments(e.Row, 6))) = 0) Then e.Cancel = True
     End Sub
 
 End Class

@@ -4368,7 +4368,12 @@ CREATE TABLE [dbo].[tblInvAsmDoc] (
     [intAccount] nvarchar(100) NULL,
     [strAsmDocID] nvarchar(100) NULL,
     [dteJournalDate] datetime NULL,
-    [strComment] nvarchar(max) NULL
+    [strComment] nvarchar(max) NULL,
+    [lngJourID] bigint NULL,
+    [decAddCost] decimal(19,4) NULL DEFAULT 0,
+    [decTotalCostCom] decimal(19,4) NULL DEFAULT 0,
+    [decTotalCostFin] decimal(19,4) NULL DEFAULT 0,
+    [intDept] int NULL
 )
 GO
 
@@ -20399,7 +20404,7 @@ END
 GO
 
 -- Income statement across departments: each income statement account with each department that
--- carries it, read by position: account, department, description, type, opening balance.
+-- carries it, read by position: account, department, description, type, opening balance, class.
 CREATE PROCEDURE [dbo].[SPRptListIncomeDeptCLoadQuery_1]
     @SQuidYearID uniqueidentifier = NULL,
     @optCurrentYear_IsChecked bit = 1,
@@ -20412,7 +20417,7 @@ BEGIN
     CREATE TABLE #ad ([intGLNumber] nvarchar(50), [intDept] int, [decOpenBalance] decimal(19,4));
     CREATE TABLE #j ([lngJourID] bigint, [dteJournalDate] datetime, [strSource] nvarchar(255), [strComment] nvarchar(max), [intGLNumber] nvarchar(50), [intDept] int, [decAmount] decimal(19,4));
     EXEC [dbo].[prRptYearLedger] @optPreviousYear_IsChecked = @optPreviousYear_IsChecked, @optHistoryYear_IsChecked = @optHistoryYear_IsChecked, @SQuidYearID = @SQuidYearID;
-    SELECT a.[intGLNumber], d.[intDept], a.[strDesc], a.[intAccType], CAST(d.[decOpenBalance] AS decimal(19,4)) AS [decOpenBalance]
+    SELECT a.[intGLNumber], d.[intDept], a.[strDesc], a.[intAccType], CAST(d.[decOpenBalance] AS decimal(19,4)) AS [decOpenBalance], a.[intAccClass]
     FROM #a a INNER JOIN #ad d ON d.[intGLNumber] = a.[intGLNumber]
     WHERE a.[intAccType] >= 4
     ORDER BY a.[intAccType], a.[intGLNumber], d.[intDept];
