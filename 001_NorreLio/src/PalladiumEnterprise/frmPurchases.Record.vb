@@ -168,11 +168,13 @@ Partial Friend Class frmPurchases
             cmdFields.ExecuteNonQuery()
             For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
                 If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
-                Dim cmdLine As New SqlCommand("INSERT INTO tblOrderDocPDT (strPartNumber, strLocation, decStockQtyRemain, strOrdPDocID, decLineTotExc, decLineTaxAmt, decBuyQty, decBuyQtyRemain, decLineTotExcF, decLineTaxAmtF, intLineNo, bitDiscountTax, strPartDesc, decStockQty, strCurrency, strBuyUnit, decPriceEaExc, intType, decEaIncTax, strTaxCode) VALUES (@SQPart, @SQLocation, @SQStockQty, @SQDocNumber, @SQTotExc, @SQTax, @SQBuyQty, @SQBuyQty, @SQTotExcF, @SQTaxF, @SQLine, 0, @SQDesc, @SQStockQty, @SQCurrency, @SQBuyUnit, @SQPriceExc, @SQType, @SQPrice, @SQTaxCode)", cn, trn)
+                Dim cmdLine As New SqlCommand("INSERT INTO tblOrderDocPDT (strPartNumber, strLocation, decStockQtyRemain, strOrdPDocID, decLineTotExc, decLineTaxAmt, decBuyQty, decBuyQtyRemain, decLineTotExcF, decLineTaxAmtF, intLineNo, bitDiscountTax, strPartDesc, decStockQty, strCurrency, strBuyUnit, decPriceEaExc, intType, decEaIncTax, strTaxCode, strStockUnit, decTotIncTax) VALUES (@SQPart, @SQLocation, @SQStockQty, @SQDocNumber, @SQTotExc, @SQTax, @SQBuyQty, @SQBuyQty, @SQTotExcF, @SQTaxF, @SQLine, 0, @SQDesc, @SQStockQty, @SQCurrency, @SQBuyUnit, @SQPriceExc, @SQType, @SQPrice, @SQTaxCode, @SQStockUnit, @SQTotInc)", cn, trn)
                 cmdLine.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
                 AddLineParameters(cmdLine, intRow)
                 cmdLine.Parameters.AddWithValue("@SQBuyUnit", CStr(flxPurchases(intRow, 7)))
                 cmdLine.Parameters.AddWithValue("@SQTaxCode", CStr(flxPurchases(intRow, 12)))
+                cmdLine.Parameters.AddWithValue("@SQStockUnit", CStr(flxPurchases(intRow, 9)))
+                cmdLine.Parameters.AddWithValue("@SQTotInc", CDec(flxPurchases(intRow, 14)))
                 cmdLine.Parameters.AddWithValue("@SQTotExcF", If(IsForeignDocument(), LineTotalExc(intRow), 0D))
                 cmdLine.Parameters.AddWithValue("@SQTaxF", If(IsForeignDocument(), CDec(flxPurchases(intRow, 13)), 0D))
                 cmdLine.ExecuteNonQuery()

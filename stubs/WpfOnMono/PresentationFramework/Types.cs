@@ -70,6 +70,10 @@ namespace System.Windows.Controls
     {
     }
 
+    public class DatePicker : global::System.Windows.Controls.Control
+    {
+    }
+
     public class Decorator : global::System.Windows.FrameworkElement
     {
     }
@@ -79,6 +83,10 @@ namespace System.Windows.Controls
     }
 
     public class Grid : global::System.Windows.Controls.Panel
+    {
+    }
+
+    public class GroupBox : global::System.Windows.Controls.HeaderedContentControl
     {
     }
 

@@ -7080,7 +7080,40 @@ CREATE TABLE [dbo].[tblOrderDocPDT] (
     [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
     [intType] tinyint NULL,
     [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
-    [strTaxCode] nvarchar(100) NULL
+    [strTaxCode] nvarchar(100) NULL,
+    -- the stock unit, totals, fields, discounts and weights frmPurchases' order loader
+    -- (LoadDocumentForConversion) reads
+    [strStockUnit] nvarchar(100) NULL DEFAULT '',
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTax] decimal(19,4) NULL DEFAULT 0,
+    [decTotIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [imgTaxObj] varbinary(max) NULL,
+    [strInvField1] nvarchar(100) NULL DEFAULT '',
+    [strInvField2] nvarchar(100) NULL DEFAULT '',
+    [strInvField3] nvarchar(100) NULL DEFAULT '',
+    [strInvField4] nvarchar(100) NULL DEFAULT '',
+    [strInvField5] nvarchar(100) NULL DEFAULT '',
+    [strInvField6] nvarchar(100) NULL DEFAULT '',
+    [strLineField1] nvarchar(100) NULL DEFAULT '',
+    [strLineField2] nvarchar(100) NULL DEFAULT '',
+    [strLineField3] nvarchar(100) NULL DEFAULT '',
+    [strLineField4] nvarchar(100) NULL DEFAULT '',
+    [strLineField5] nvarchar(100) NULL DEFAULT '',
+    [strLineField6] nvarchar(100) NULL DEFAULT '',
+    [strLineField7] nvarchar(100) NULL DEFAULT '',
+    [strLineField8] nvarchar(100) NULL DEFAULT '',
+    [strLineField9] nvarchar(100) NULL DEFAULT '',
+    [strLineField10] nvarchar(100) NULL DEFAULT '',
+    [strLineField11] nvarchar(100) NULL DEFAULT '',
+    [strLineField12] nvarchar(100) NULL DEFAULT '',
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strPartExtendedDesc] nvarchar(max) NULL DEFAULT '',
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [uidTransactionFieldID] uniqueidentifier NULL,
+    [intSODocItemLineNo] int NULL
 )
 GO
 
