@@ -37,13 +37,13 @@ Partial Friend Class frmPurchases
 
                         ' By default the issued quantity is the total across stocking bins that
                         ' share this line's location and item code.
-                        Dim sumIssueQty As Object = listInvBinExtRowId.Where(Function(s) s.strLocName.Equals(flxPurchases(i, "DT_LocName")) And s.strPartNumber.Equals(flxPurchases(i, "DT_ItemCode")) And s.bitStockingBin = True).Sum(Function(s) s.decIssueQty)
+                        Dim sumIssueQty As Object = listInvBinExtRowId.Where(Function(s) s.strLocName.Equals(flxPurchases(i, 3)) And s.strPartNumber.Equals(flxPurchases(i, 1)) And s.bitStockingBin = True).Sum(Function(s) s.decIssueQty)
 
                         If Not String.IsNullOrWhiteSpace(CStr(flxPurchases(i, 54))) Then
                             ' When column 54 holds text, the line is tied to one bin row, so only
                             ' entries with that row id are summed and the stocking-bin filter no
                             ' longer applies.
-                            sumIssueQty = listInvBinExtRowId.Where(Function(s) s.intRowId.Equals(CInt(flxPurchases(i, "DT_BinRowId")))).Sum(Function(s) s.decIssueQty)
+                            sumIssueQty = listInvBinExtRowId.Where(Function(s) s.intRowId.Equals(CInt(flxPurchases(i, 60)))).Sum(Function(s) s.decIssueQty)
                         End If
 
                         'If binRowId is from bininventory , stockingbin will always have blank binrawid in dtorig

@@ -38,9 +38,11 @@ Namespace Forms
 
         <Fact>
         Public Sub OrderForAcmeIsInvoicedIntoStockTheVendorsBalanceAndTheLedger()
-            ' The store the widgets are kept in, under a stock account set; a tender on account.
+            ' The store the widgets are kept in, its receiving bin, under a stock account set; a tender on account.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 0, 0, 0, 1, 1)",
                 "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
                 "UPDATE tblInv SET strAcctSet = 'STOCK', strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strExtendedDesc = '', decMass = 0, decVolumetricWeight = 0, strUnitOfMeasure = '', strDimProCode = '', decCostOnPO = 0, bitUseLPPOnPO = 0 WHERE strPartNumber = 'WIDGET'",
                 "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Account', 'On account', '2000', 0, 1, 2)",
@@ -91,6 +93,13 @@ Namespace Forms
                                         pi.Show()
                                         Invoke(pi, "LoadDocumentForConversion", strOrder, False)
                                     End Sub, Function(dlg) False)
+                    ' The quantity confirmed on the line, which takes its receiving bin (the order's manual tax goes).
+                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 4, "5"),
+                        Function(dlg)
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.Close()
+                            Return True
+                        End Function)
                     pi.txtVendInvNo.Text = "ACME-7"
                     pi.cboPayment.SelectedItem = "Account"
                     DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
