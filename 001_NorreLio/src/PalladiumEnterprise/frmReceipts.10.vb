@@ -99,8 +99,8 @@ Partial Public Class frmReceipts
 
     'Local Variable created in mSystemVariables
     Private oRCOptions As RCOptions
-    Private blnUsingCashBook As Boolean = False
-    Private blnOpenViaCashBook As Boolean = False
+    Friend blnUsingCashBook As Boolean = False
+    Friend blnOpenViaCashBook As Boolean = False
 
     'blnDepositChanged is true when the nuddeposit changes value.  
     Private blnDepositChanged As Boolean = False

@@ -3112,11 +3112,13 @@ CREATE TABLE [dbo].[tblBankManagerMappings] (
 )
 GO
 
+-- dteReconciled: the statement date of the bank reconciliation (frmBankRecon) that cleared the line.
 CREATE TABLE [dbo].[tblBankRecTrans] (
     [strSource] nvarchar(100) NULL,
     [lngJourID] bigint NULL,
     [intLineNum] int NULL,
-    [dteJourDate] datetime NULL
+    [dteJourDate] datetime NULL,
+    [dteReconciled] datetime NULL
 )
 GO
 
