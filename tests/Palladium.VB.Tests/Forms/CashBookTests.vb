@@ -30,10 +30,10 @@ Namespace Forms
         End Function
 
         <Fact>
-        Public Sub ReceiptAndPaymentFromTheCashBookPostToTheBankAndShowInItsRunningBalance()
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+        Public Sub ReceiptAndPaymentFromTheCashBookPostToTheBankShowInItsRunningBalanceAndReconcile()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblAccounts SET bitRecon = 1 WHERE intGLNumber = '1000'")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .ARReceipts = True, .APPayments = True}
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .ARReceipts = True, .APPayments = True, .GLRecon = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             mSysVariables.dteCurrentYearBegan = #1/1/2026#
             mSysVariables.dteCurrentYearEnds = #12/31/2026#
@@ -72,6 +72,18 @@ Namespace Forms
                         lines.Add(String.Format("{0}|{1:0.00}|{2:0.00}|{3:0.00}", flx(r, 2), flx(r, 4), flx(r, 5), flx(r, 6)))
                     Next
                     Assert.Equal({"|||0.00", "RC-000000001|100.00|0.00|100.00", "PY-000000001|0.00|40.00|60.00"}, lines.ToArray())
+
+                    ' The statement shows the receipt only: ticked, it clears the statement balance; recorded, it
+                    ' leaves the list and stays in the cleared balance.
+                    cb.btnRecon.PerformClick()
+                    Dim rec As frmBankRecon = cb.MdiChildren.OfType(Of frmBankRecon)().Single()
+                    Assert.Equal({"RC-000000001", "PY-000000001"}, {rec.flxRecon(1, 2), rec.flxRecon(2, 2)})
+                    rec.nudStatement.Value = 100
+                    rec.flxRecon(1, 0) = True
+                    rec.GetType().GetMethod("flxRecon_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(rec, {rec.flxRecon, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0)})
+                    Assert.Equal({100D, 0D}, {rec.nudCleared.Value, rec.nudDifference.Value})
+                    DialogPlay.Play(Sub() rec.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal({"2", "PY-000000001", "100.00"}, {rec.flxRecon.Rows.Count.ToString(), CStr(rec.flxRecon(1, 2)), rec.nudCleared.Value.ToString("0.00")})
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
