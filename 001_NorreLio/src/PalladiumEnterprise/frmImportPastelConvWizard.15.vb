@@ -8,74 +8,6 @@ Partial Public Class frmImportPastelConvWizard
 
 #Region "Combo lists"
 
-    ' Sales tax codes (column 5 of flxMapTaxCodes) come from the codes for all or sales journals,
-    ' purchase tax codes (column 6) from those for all or purchase journals, as BuildTaxCodesComboList
-    ' splits them for customers and vendors.
-    Private Sub MapTaxCodesComboList()
-        Dim strSalesComboData As String = ""
-        Dim strPurchaseComboData As String = ""
-
-        For i As Integer = 1 To flxTaxCodes.Rows.Count - 1
-            Select Case Mid(CStr(flxTaxCodes(i, 3)), 1, 1)
-                Case "A"
-                    strSalesComboData = strSalesComboData & CStr(flxTaxCodes(i, 1)) & vbTab & CStr(flxTaxCodes(i, 2)) & "|"
-                    strPurchaseComboData = strPurchaseComboData & CStr(flxTaxCodes(i, 1)) & vbTab & CStr(flxTaxCodes(i, 2)) & "|"
-                Case "S"
-                    strSalesComboData = strSalesComboData & CStr(flxTaxCodes(i, 1)) & vbTab & CStr(flxTaxCodes(i, 2)) & "|"
-                Case "P"
-                    strPurchaseComboData = strPurchaseComboData & CStr(flxTaxCodes(i, 1)) & vbTab & CStr(flxTaxCodes(i, 2)) & "|"
-            End Select
-        Next i
-
-        flxMapTaxCodes.Cols(5).DataMap = New C1.Win.C1FlexGrid.MultiColumnDictionary(strSalesComboData, 0, False)
-        flxMapTaxCodes.Cols(6).DataMap = New C1.Win.C1FlexGrid.MultiColumnDictionary(strPurchaseComboData, 0, False)
-    End Sub
-
-    ' The account set of an inventory item (column 3) is one of the inventory account sets, that of a
-    ' service one of the service account sets.
-    Private Sub BuildAccountSetsComboList()
-        Dim strInvComboData As String = ""
-        Dim strServComboData As String = ""
-
-        For i As Integer = 1 To flxAccountSetInv.Rows.Count - 1
-            strInvComboData = strInvComboData & CStr(flxAccountSetInv(i, 1)) & vbTab & CStr(flxAccountSetInv(i, 2)) & "|"
-        Next i
-        For i As Integer = 1 To flxAccountSetServ.Rows.Count - 1
-            strServComboData = strServComboData & CStr(flxAccountSetServ(i, 1)) & vbTab & CStr(flxAccountSetServ(i, 2)) & "|"
-        Next i
-
-        flxImportInvItem.Cols(3).DataMap = New C1.Win.C1FlexGrid.MultiColumnDictionary(strInvComboData, 0, False)
-        flxImportInvService.Cols(3).DataMap = New C1.Win.C1FlexGrid.MultiColumnDictionary(strServComboData, 0, False)
-    End Sub
-
-    ' Next is allowed once every inventory account set has its four accounts and every service
-    ' account set its two.
-    Private Sub CheckWizardAccountSetsCompleted()
-        flxAccountSetInv.FinishEditing()
-        flxAccountSetServ.FinishEditing()
-
-        Try
-            If Not chkWizAccountSets.Checked Then
-                For i As Integer = 1 To flxAccountSetInv.Rows.Count - 1
-                    If CStr(flxAccountSetInv(i, 3)) = "" Or CStr(flxAccountSetInv(i, 4)) = "" Or CStr(flxAccountSetInv(i, 5)) = "" Or CStr(flxAccountSetInv(i, 6)) = "" Then
-                        btnNext.Enabled = False
-                        Exit Sub
-                    End If
-                Next
-                For i As Integer = 1 To flxAccountSetServ.Rows.Count - 1
-                    If CStr(flxAccountSetServ(i, 3)) = "" Or CStr(flxAccountSetServ(i, 4)) = "" Then
-                        btnNext.Enabled = False
-                        Exit Sub
-                    End If
-                Next
-            End If
-            btnNext.Enabled = True
-        Catch ex As Exception
-            mSystemVariables.ErrorDialog.Show(ex, Me, False)
-            btnNext.Enabled = False
-        End Try
-    End Sub
-
     ' A grid cell that holds a picked "code<Tab>description" keeps the code.
     Private Function CodeOf(ByVal objValue As Object) As String
         Dim strValue As String = CStr(objValue)
@@ -86,54 +18,6 @@ Partial Public Class frmImportPastelConvWizard
 #End Region
 
 #Region "Load wizard steps"
-
-    ' The old package's payment terms (the days of its customers and suppliers) each map to a
-    ' Palladium term (column 2, picked from tblTerms). A mapping saved earlier comes back first.
-    Private Sub LoadWizardMapTerms()
-        Try
-            If cn.State <> ConnectionState.Open Then cn.Open()
-            flxMapTerms.Redraw = False
-            flxMapTerms.Rows.Count = 1
-
-            Dim strTerms As String = ""
-            Using dr As SqlDataReader = New SqlCommand("SELECT strTerm FROM tblTerms ORDER BY strTerm", cn).ExecuteReader
-                While dr.Read
-                    strTerms = strTerms & "|" & CStr(dr(0))
-                End While
-            End Using
-            CType(flxMapTerms.Cols(2), C1.Win.C1FlexGrid.RowCol).ComboList = strTerms
-
-            Dim cmd As SqlCommand
-            If CInt(New SqlCommand("SELECT COUNT(strPPTerm) FROM tblUtilityTerms", cn).ExecuteScalar) > 0 Then
-                lblWizTermsData.Text = "Data Loaded From Utility Steps"
-                cmd = New SqlCommand("SELECT strPPTerm, strTerm FROM tblUtilityTerms ORDER BY strPPTerm", cn)
-            Else
-                lblWizTermsData.Text = If(bitEvo, "Data Loaded From Evolution", "Data Loaded From Pastel Partner")
-                cmd = New SqlCommand("SELECT DISTINCT CAST(PaymentTerms AS nvarchar(50)), '' FROM (SELECT PaymentTerms FROM tblUtilityPervCustomerMaster UNION SELECT PaymentTerms FROM tblUtilityPervSupplierMaster) Z WHERE PaymentTerms IS NOT NULL", cn)
-            End If
-            Using dr As SqlDataReader = cmd.ExecuteReader
-                While dr.Read
-                    With flxMapTerms.Rows.Add
-                        .Item(1) = CStr(dr(0))
-                        .Item(2) = CStr(dr(1))
-                    End With
-                End While
-            End Using
-
-            btnNext.Enabled = True
-            For i As Integer = 1 To flxMapTerms.Rows.Count - 1
-                If CStr(flxMapTerms(i, 2)) = "" Then btnNext.Enabled = False
-            Next
-        Catch ex As Exception
-            ErrorDialog.Show(ex, Me, False)
-        Finally
-            flxMapTerms.Redraw = True
-            Try
-                If cn.State <> ConnectionState.Closed Then cn.Close()
-            Catch
-            End Try
-        End Try
-    End Sub
 
     ' The old package's currencies (column 1) each map to a Palladium currency (column 2, picked
     ' from tblCurrency). A mapping saved earlier comes back first.
