@@ -93,7 +93,18 @@ Partial Public Class frmSales
             If cboPayment.Items.Count > 0 Then cboPayment.SelectedIndex = 0
             If strTempTender.Length > 0 Then cboPayment.SelectedItem = strTempTender
 
+            ' The departments as "intDept strDesc" after item 0 (no department): the customer's and
+            ' a loaded document's department are matched on the first four characters.
+            cboDepartment.Items.Clear()
+            cboDepartment.Items.Add("")
+            Using rdrDept As SqlDataReader = New SqlCommand("SELECT intDept, strDesc FROM tblDepartments", cn).ExecuteReader
+                While rdrDept.Read
+                    cboDepartment.Items.Add(CType(rdrDept(0), String) & " " & CType(rdrDept(1), String))
+                End While
+            End Using
+
             oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn)
+            DefaultOptions = New Global.Palladium.DataAccess.Repository.CommonAccessDB().GetDefaultNotesForVB()
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try

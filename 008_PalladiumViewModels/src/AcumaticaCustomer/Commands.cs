@@ -113,10 +113,16 @@ namespace Palladium.ViewModels.AcumaticaCustomer {
 
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/typed/")]
     public enum FilterCondition {
+
+        /// <remarks/>
+        Equals,
     }
 
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/typed/")]
     public enum FilterOperator {
+
+        /// <remarks/>
+        And,
     }
 
     [System.SerializableAttribute()]
