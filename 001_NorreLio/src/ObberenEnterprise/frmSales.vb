@@ -24,7 +24,7 @@ Partial Public Class frmSales
     Dim listAllowDeliveryDays As List(Of String)
     Dim blnDeliveryAdvice As Boolean
     Dim _cRMCount As Integer
-    Dim lstBOM As List(Of InvBOM)
+    Dim lstBOM As New List(Of InvBOM)
 
     Friend WithEvents txtDocNumber As System.Windows.Forms.TextBox
     Friend WithEvents txtCustNumber As System.Windows.Forms.TextBox

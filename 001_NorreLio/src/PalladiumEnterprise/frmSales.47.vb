@@ -35,7 +35,7 @@ Partial Public Class frmSales
     ''' strCurrentDocNumber is only passed on for credit requests (ProcessDocument) and credit notes
     ''' (ProcessInvoice).
     ''' </summary>
-    Private Sub FileRecord(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing, Optional ByVal strCurrentDocNumber As String = "")
+    Private Sub FileRecord(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing, Optional ByVal strCurrentDocNumber As String = "") Handles btnRecord.Click, mnuFileRecord.Click
 
         ' Commits any cell still in edit mode so the row clean-up and line checks below read
         ' committed values.
