@@ -32,6 +32,9 @@ Namespace Forms
                         "VALUES (1, 'Blue Bay Traders', '2026-06-01', '2026-06-01', 'Administrator', 'INV-000000001', '', '', 1, 115, 0, 'ZAR', 0, 1, 0, 0, 0, '2026-06-01', '2026-07-01')")
             batches.Add("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 115, 1, 0, 0, 0, 115)")
             batches.Add("UPDATE tblCustomers SET decBalDue = 115, decIntRate = 18, strTerm = '30 Days' WHERE strCustName = 'Blue Bay Traders'")
+            ' The service item the interest is billed with.
+            batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, strBuyUnit, strStockUnit, strSellUnit, strSellStockUnit, decBuyToStock, decSellFromStock, decLastPPUnit, bitInactive, dteLastUpdated, strField1, strField2, strField3, strField4, strField5, strField6, strDimProCode, strExtendedDesc, strUnitOfMeasure, decDefSaleQty) " &
+                        "VALUES ('INTEREST', 'Interest', 4, 'GEN', '4000', 'Each', 'Each', 'Each', 'Each', 1, 1, 0, 0, GETDATE(), '', '', '', '', '', '', '', '', '', 1)")
             ' The account tender the interest invoice is charged to.
             batches.Add("INSERT INTO tblTenderTypes (strName, strDescription, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder) VALUES ('On Account', 'On Account', 0, 1, 1, 2)")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
@@ -39,7 +42,8 @@ Namespace Forms
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.cn = New SqlConnection(strCompany)
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             mSysVariables.dteCurrentYearBegan = #1/1/2026#
             mSysVariables.dteCurrentYearEnds = #12/31/2026#

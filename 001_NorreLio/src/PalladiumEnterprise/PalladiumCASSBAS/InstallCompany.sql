@@ -548,13 +548,13 @@ INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, st
 VALUES ('INSTALL', 'Installation', 4, 'GEN', '4000', 'Hour', 'Hour', 'Hour', 1, 1, 0, 0, GETDATE());
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('WIDGET', 'Acme Supplies', 'AC-W1', 'Widget', 0, 10, 1);
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('GADGET', 'Acme Supplies', 'AC-G1', 'Gadget', 0, 25, 1);
--- The items' texts the sales lines read (blank, as the item form saves them), their regular selling prices, their category's margin alert, and the customers on that price list with the settings the sales form reads.
-UPDATE tblInv SET strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strSellStockUnit = strStockUnit, strDimProCode = '', strExtendedDesc = '', strUnitOfMeasure = '';
+-- The items' texts the sales lines read (blank, as the item form saves them), their default sale quantity and regular selling prices, their category's margin alert, and the customers on that price list with the settings the sales and receipts forms read.
+UPDATE tblInv SET strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strSellStockUnit = strStockUnit, strDimProCode = '', strExtendedDesc = '', strUnitOfMeasure = '', decDefSaleQty = 1;
 INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES (NEWID(), 'WIDGET', 'REGULAR', 20);
 INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES (NEWID(), 'GADGET', 'REGULAR', 45);
 INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES (NEWID(), 'INSTALL', 'REGULAR', 0);
 UPDATE tblInvCat SET intAlertOnMinMarginPerc = 0;
-UPDATE tblCustomers SET strPricelist = 'REGULAR', strTerm = '30 Days', strVAT = '', strCellPhone = '', intDelMethod = 0, intPartialBackorders = 0, strMatrixType = '', strStreet2 = '', strSuburb = '', strProvince = '', strPostal = '', strCountry = 'South Africa', strTenderType = '';
+UPDATE tblCustomers SET strPricelist = 'REGULAR', strTerm = '30 Days', strVAT = '', strCellPhone = '', intDelMethod = 0, intPartialBackorders = 0, strMatrixType = '', strStreet2 = '', strSuburb = '', strProvince = '', strPostal = '', strCountry = 'South Africa', strTenderType = '', intNAPrintMethod = 0;
 GO
 
 -- Value added tax: one definition (input and output accounts) and the standard-rated and exempt codes for all journals.
