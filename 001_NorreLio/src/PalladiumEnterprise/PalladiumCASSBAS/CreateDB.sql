@@ -9038,25 +9038,48 @@ CREATE TABLE [dbo].[tblVendPay] (
 GO
 
 CREATE TABLE [dbo].[tblVendPayApproval] (
+    [lngVendPayApprovalID] bigint IDENTITY(1,1) NOT NULL,
+    [strUserName] nvarchar(255) NULL,
     [dteJournalDate] datetime NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [strVendName] nvarchar(255) NULL,
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
     [bitIsForeign] bit NULL DEFAULT 0,
-    [lngVendPayApprovalID] bigint NULL,
-    [strVendName] nvarchar(255) NULL
+    [decTotalF] decimal(19,4) NULL DEFAULT 0,
+    [decExchange] decimal(19,6) NULL DEFAULT 1,
+    [bitPrepaymentUsed] bit NULL DEFAULT 0,
+    [decPrepayment] decimal(19,4) NULL DEFAULT 0,
+    [decPrepaymentF] decimal(19,4) NULL DEFAULT 0,
+    [bitVoided] bit NULL DEFAULT 0,
+    [strWTTaxCode] nvarchar(50) NULL,
+    [decWithholdTax] decimal(19,4) NULL DEFAULT 0,
+    [decWithholdTaxAmt] decimal(19,4) NULL DEFAULT 0,
+    [decWithholdTaxAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strComment] nvarchar(max) NULL DEFAULT '',
+    CONSTRAINT [PK_tblVendPayApproval] PRIMARY KEY ([lngVendPayApprovalID])
 )
 GO
 
 CREATE TABLE [dbo].[tblVendPayApprovalDT] (
+    [lngID] bigint NULL,
+    [lngVendPayApprovalID] bigint NULL,
+    [strInvDepNumber] nvarchar(100) NULL,
     [strInvPDocID] nvarchar(100) NULL,
+    [dteJournalDate] datetime NULL,
+    [strCurrency] nvarchar(10) NULL,
+    [decExchange] decimal(19,6) NULL DEFAULT 1,
     [decOrgAmount] decimal(19,4) NULL DEFAULT 0,
+    [decLocalAmount] decimal(19,4) NULL DEFAULT 0,
+    [decAmount] decimal(19,4) NULL DEFAULT 0,
+    [decWithholdTax] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decAmountF] decimal(19,4) NULL DEFAULT 0,
+    [decWithholdTaxF] decimal(19,4) NULL DEFAULT 0,
+    [bitPaid] bit NULL DEFAULT 0,
+    [lngVendPayApprovalLineID] bigint IDENTITY(1,1) NOT NULL,
     [decDiscount] decimal(19,4) NULL DEFAULT 0,
     [decDiscountF] decimal(19,4) NULL DEFAULT 0,
-    [decAmount] decimal(19,4) NULL DEFAULT 0,
-    [decAmountF] decimal(19,4) NULL DEFAULT 0,
-    [lngVendPayApprovalID] bigint NULL,
-    [bitPaid] bit NULL DEFAULT 0,
-    [lngID] bigint IDENTITY(1,1) NOT NULL,
-    [lngVendPayApprovalLineID] bigint NULL,
-    CONSTRAINT [PK_tblVendPayApprovalDT] PRIMARY KEY ([lngID])
+    CONSTRAINT [PK_tblVendPayApprovalDT] PRIMARY KEY ([lngVendPayApprovalLineID])
 )
 GO
 
