@@ -540,7 +540,7 @@ Friend Class frmPurchasesReOrderPicker
     Private Sub btnVendLookup_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles btnVendLookup.Click
 
         'Display the Vendor Lookup form...
-        Dim frmGet As New frmVendorPicker
+        Dim frmGet As New frmVendorPickerNew
         ' Only an OK result updates the label and refreshes. A cancelled lookup leaves both as
         ' they were.
         If frmGet.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
