@@ -632,6 +632,19 @@ Public Module mEnums
 
     Public Enum InvType
         NonStockInventoryItem = 4
+        ''' <summary>Misc (GL) items, tblInv.intType 5: no location stock, no bins (frmWHStockPick skips type 5 lines' bin lookup).</summary>
+        Misc = 5
+    End Enum
+
+    ''' <summary>tblInvSerialTypes.intType: 1 lots, 0 serial numbers (001's serial dialogs treat type 1 as lot tracking).</summary>
+    Public Enum InvSerialLotType
+        Lot = 1
+    End Enum
+
+    ''' <summary>A document line's type as frmWHStockPick reads it from tblInv.intType: a line-total line is none of the item
+    ''' types 1, 4, 5, 11; 2 is chosen here, as no item has it.</summary>
+    Public Enum DocumentLineType
+        pdLineTotal = 2
     End Enum
 
     Public Enum InvJournalType

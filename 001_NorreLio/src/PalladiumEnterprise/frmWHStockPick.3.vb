@@ -87,7 +87,7 @@ Partial Public Class frmWHStockPick
                 Next
 
                 ' Bin allocations are matched to this line by its grid row index.
-                listInvBinExt = listInvBinExtRowId.Where(Function(c) c.strPickTicketLineRowId = Row).ToList()
+                listInvBinExt = listInvBinExtRowId.Where(Function(c) c.intRowId = Row).ToList()
 
                 Dim dblQty As Decimal = CDec(flxSales(Row, 12))
                 ''Call serial Numbers form.

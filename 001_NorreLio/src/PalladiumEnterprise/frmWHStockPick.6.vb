@@ -58,8 +58,8 @@ RETRY_CONNECTION:
                         ' Each line posts a pair of entries with opposite signs. The BOM rows for
                         ' the second entry are selected by the negated line number, the same
                         ' pairing used when the pick is posted.
-                        inven.Add(oItem.PartNumber, oItem.Location, oItem.Qty, oItem.LineNo, False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intItemLineNo = oItem.LineNo).ToList)
-                        inven.Add(oItem.PartNumber, oItem.Location, oItem.Qty * -1, oItem.LineNo, False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intItemLineNo = oItem.LineNo * -1).ToList)
+                        inven.Add(oItem.PartNumber, oItem.Location, oItem.Qty, oItem.LineNo, False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intMainLineNo = oItem.LineNo).ToList)
+                        inven.Add(oItem.PartNumber, oItem.Location, oItem.Qty * -1, oItem.LineNo, False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intMainLineNo = oItem.LineNo * -1).ToList)
                     End If
                 Next
 
@@ -93,7 +93,7 @@ RETRY_CONNECTION:
                 ' The reversal is committed to the journal and inventory transactions before the
                 ' repost starts. Both use the same transaction.
                 inven.uCommitJournal()
-                inven.uCommitInvTrans(, PL_InvTrackingModuleTypes.PickTicket, txtPTNumber.Text, txtCustNumber.Text)
+                inven.uCommitInvTrans(0, PL_InvTrackingModuleTypes.PickTicket, txtPTNumber.Text, txtCustNumber.Text)
 
                 'serial stuff
                 If Not oSerialNumbersAdjusts Is Nothing Then
@@ -375,8 +375,8 @@ RETRY_CONNECTION:
                     ' Out of and back into the same location as a pair. The line number passed
                     ' here is the grid row index, and the BOM rows are keyed by the row id and its
                     ' negation.
-                    invenn.Add(flxSales.Item(R, 1), flxSales.Item(R, 3), CDec(flxSales.Item(R, 6)) * -1, CInt(R), False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intItemLineNo = intRowId).ToList)
-                    invenn.Add(flxSales.Item(R, 1), flxSales.Item(R, 3), CDec(flxSales.Item(R, 6)), CInt(R), False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intItemLineNo = intRowId * -1).ToList)
+                    invenn.Add(flxSales.Item(R, 1), flxSales.Item(R, 3), CDec(flxSales.Item(R, 6)) * -1, CInt(R), False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intMainLineNo = intRowId).ToList)
+                    invenn.Add(flxSales.Item(R, 1), flxSales.Item(R, 3), CDec(flxSales.Item(R, 6)), CInt(R), False, 0, 0, 0, False, 0, 0, False, 0, False, False, False, lstBOM.Where(Function(x As InvBOM) x.intMainLineNo = intRowId * -1).ToList)
 
                     Dim lbinext As List(Of InvBinExt) = listInvBinExtRowIdBOM.Where(Function(x As InvBinExt) x.intMainRowId = intRowId).ToList
                     For Each oItem In lbinext

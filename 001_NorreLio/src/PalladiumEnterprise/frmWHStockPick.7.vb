@@ -302,7 +302,7 @@ Partial Public Class frmWHStockPick
             For i As Integer = 1 To Me.flxSales.Rows.Count - 1
                 Dim strBins As String = String.Empty
                 Dim strBinPK As String = String.Empty
-                Dim listBinDT As List(Of InvDocDTBin) = listBins.Where(Function(t) t.strPkTkDocID = flxSales(i, "RowId")).ToList
+                Dim listBinDT As List(Of InvDocDTBin) = listBins.Where(Function(t) t.intLineNo = flxSales(i, "RowId")).ToList
                 If listBinDT IsNot Nothing Then
                     For Each invBin As InvDocDTBin In listBinDT
                         ' Each code is added with a leading comma, and the ends are trimmed below.

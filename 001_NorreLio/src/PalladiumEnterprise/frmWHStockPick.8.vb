@@ -46,10 +46,10 @@ Partial Public Class frmWHStockPick
                         binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode = strPartNumber Or x.strBinCode = "") And x.strLocName = strLocName)
                         If binIndx < 0 Then
                             'find only single non-location + description specific bin in the list
-                            binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode = strPartNumber Or x.strBinCode = "") And (x.strLocName = "" Or x.strItemDescription = ""))
+                            binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode = strPartNumber Or x.strBinCode = "") And (x.strLocName = "" Or x.strDescription = ""))
                             If binIndx < 0 Then
-                                If listInvBinExt.Where(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strItemDescription <> "")).Count = 1 Then
-                                    binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strItemDescription <> ""))
+                                If listInvBinExt.Where(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strDescription <> "")).Count = 1 Then
+                                    binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strDescription <> ""))
                                 End If
                             End If
                         End If
@@ -102,10 +102,10 @@ Partial Public Class frmWHStockPick
                 binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode = strPartNumber Or x.strBinCode = "") And x.strLocName = strLocName)
                 If binIndx < 0 Then
                     'find only single non-location + description specific bin in the list
-                    binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode = strPartNumber Or x.strBinCode = "") And (x.strLocName = "" Or x.strItemDescription = ""))
+                    binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode = strPartNumber Or x.strBinCode = "") And (x.strLocName = "" Or x.strDescription = ""))
                     If binIndx < 0 Then
-                        If listInvBinExt.Where(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strItemDescription <> "")).Count = 1 Then
-                            binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strItemDescription <> ""))
+                        If listInvBinExt.Where(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strDescription <> "")).Count = 1 Then
+                            binIndx = listInvBinExt.FindIndex(Function(x) (x.strBinCode <> "") And (x.strLocName <> "" Or x.strDescription <> ""))
                         End If
                     End If
                 End If
@@ -258,7 +258,7 @@ Partial Public Class frmWHStockPick
             If lstBOM.FindIndex(Function(x) x.intMainLineNo = flxSales(flxSales.Row, 15)) >= 0 Then lstBOM.RemoveAll(Function(x) x.intMainLineNo = flxSales(flxSales.Row, 15))
 
             Dim line As Integer = 1
-            For Each x As Palladium.DAL.InvBOM In childForm.lstBOM
+            For Each x As Global.Palladium.DAL.InvBOM In childForm.lstBOM
                 ' Blank part numbers are skipped and line numbers count only kept components.
                 ' Example: components X, blank, Y get line numbers 1 and 2.
                 If Not String.IsNullOrWhiteSpace(x.strItemPartNumber) Then
@@ -274,7 +274,7 @@ Partial Public Class frmWHStockPick
             ' line.
             listInvBinExtRowIdBOM = childForm.listInvBinExtRowId
 
-            Dim bomList As New List(Of Palladium.DAL.InvBOM)
+            Dim bomList As New List(Of Global.Palladium.DAL.InvBOM)
             If lstBOM IsNot Nothing And lstBOM.Count > 0 Then
                 If cn.State <> ConnectionState.Open Then cn.Open()
 
@@ -286,7 +286,7 @@ Partial Public Class frmWHStockPick
                     If bom.lngBinId.Contains(",") Then
                         Dim lstBinData = listInvBinExtRowIdBOM.Where(Function(x) ((x.strPartNumber = bom.strItemPartNumber) And x.intRowId = bom.intMainLineNo)).ToList
                         For i As Integer = 0 To lstBinData.Count - 1
-                            Dim bomObj As New Palladium.DAL.InvBOM
+                            Dim bomObj As New Global.Palladium.DAL.InvBOM
                             bomObj.decQty = lstBinData(i).decIssueQty
                             ' All split lines keep the same intLineNo, so line numbers are not
                             ' unique after a split.

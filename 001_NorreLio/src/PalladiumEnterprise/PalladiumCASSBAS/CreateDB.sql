@@ -7393,22 +7393,25 @@ GO
 
 CREATE TABLE [dbo].[tblPickTickets] (
     [strPkTkDocID] nvarchar(100) NULL,
-    [dteJournalDate] datetime NULL,
-    [dtePicked] datetime NULL,
-    [bitPicked] bit NULL DEFAULT 0,
     [strOrdDocID] nvarchar(100) NULL,
-    [bitCleared] bit NULL DEFAULT 0,
-    [bitDA] bit NULL DEFAULT 0,
-    [strCustName] nvarchar(255) NULL,
-    [strReference] nvarchar(100) NULL,
+    [dteSystemDate] datetime NULL,
+    [dteJournalDate] datetime NULL,
     [dteRequired] datetime NULL,
     [strUserName] nvarchar(255) NULL,
+    [strCustName] nvarchar(255) NULL,
+    [strSoldTo] nvarchar(max) NULL DEFAULT '',
+    [strShipTo] nvarchar(max) NULL DEFAULT '',
+    [strReference] nvarchar(100) NULL,
+    [strNotes] nvarchar(max) NULL,
     [bitPrinted] bit NULL DEFAULT 0,
+    [bitPicked] bit NULL DEFAULT 0,
+    [dtePicked] datetime NULL,
+    [bitCleared] bit NULL DEFAULT 0,
+    [bitDA] bit NULL DEFAULT 0,
     [intDocType] tinyint NULL,
     [decTotal] decimal(19,4) NULL DEFAULT 0,
     [lngInvTrackID] bigint NULL,
     [bitStockTransferred] bit NULL DEFAULT 0,
-    [dteSystemDate] datetime NULL,
     [strPTNote] nvarchar(max) NULL
 )
 GO

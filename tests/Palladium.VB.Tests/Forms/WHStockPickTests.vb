@@ -1,0 +1,119 @@
+' 001's stock pick (frmWHStockPick, the Warehouse panel's Stock Pick item): a sales order's pick
+' ticket converted, its line picked from its shelf bin into the location's picking bin and
+' recorded, against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class WHStockPickTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub PickTicketIsPickedIntoThePickingBin()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitInactive) VALUES ('MAIN', 'WIDGET', 'Widget shelf', 0, 0), ('MAIN', 'PICK', 'Picking bay', 1, 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1), ('WIDGET', 'MAIN', 2, 0, 0, 0, 1, 0)")
+            batches.Add("UPDATE tblCustomers SET strCustCategory = 'GENERAL', strPricelist = 'REGULAR'")
+            batches.Add("INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, strUserName, strReference, decTotal, intDept) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-15', '2026-06-20', 'Administrator', 'PO 77', 125, 0)")
+            batches.Add("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, bitDelCost, bitDiscountTax) VALUES ('SO-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 5, 'Each', 1, 0, 0)")
+            ' The order's ticket as the pick tickets' issue writes it.
+            batches.Add("INSERT INTO tblPickTickets (strPkTkDocID, dteJournalDate, bitPicked, strOrdDocID, bitCleared, bitDA, strCustName, strReference, dteRequired, strUserName, bitPrinted, intDocType, decTotal, bitStockTransferred, dteSystemDate) VALUES ('TK-000000001', '2026-06-15', 0, 'SO-000000001', 0, 0, 'Blue Bay Traders', 'PO 77', '2026-06-20', 'Administrator', 0, 1, 125, 0, '2026-06-15')")
+            batches.Add("INSERT INTO tblPickTicketsDT (strPkTkDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyPicked, strUnit, intType) VALUES ('TK-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 0, 'Each', 1)")
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstErrors As New List(Of String)
+            Dim strLine As String = "", blnRecorded As Boolean = False
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Warehouse
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Stock Pick").Tag))
+                                    End Using
+                                    Using frm As frmWHStockPick = Application.OpenForms.OfType(Of frmWHStockPick)().Single()
+                                        frm.btnConvert.PerformClick()
+                                        strLine = String.Join("|", frm.txtSONumber.Text, frm.flxSales(1, 1), frm.flxSales(1, 4), frm.flxSales(1, 7))
+                                        ' 4 of the 5 are picked.
+                                        Assert.True(frm.flxSales.StartEditing(1, 6))
+                                        frm.flxSales.Editor.Text = "4"
+                                        frm.flxSales.FinishEditing(False)
+                                        frm.btnRecord.PerformClick()
+                                        blnRecorded = Not frm.btnRecord.Enabled
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    If TypeOf dlg Is frmSalesDocPicker Then
+                                        Dim picker As frmSalesDocPicker = CType(dlg, frmSalesDocPicker)
+                                        picker.flxPicker(1, 0) = True
+                                        Invoke(picker, "flxPicker_AfterEdit", picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+                                        Invoke(picker, "OK_Button_Click", picker.OK_Button, EventArgs.Empty)
+                                        Return True
+                                    End If
+                                    If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                    lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                    dlg.Close()
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Empty(lstErrors)
+            Assert.Equal("SO-000000001|WIDGET|5.0000|WIDGET", strLine)
+            Assert.True(blnRecorded)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("1|1|4.0000", value("SELECT CAST(CAST(t.bitPicked AS int) AS varchar) + '|' + CAST(CAST(t.bitStockTransferred AS int) AS varchar) + '|' + CAST(d.decQtyPicked AS varchar) FROM tblPickTickets t JOIN tblPickTicketsDT d ON d.strPkTkDocID = t.strPkTkDocID"))
+                Dim rows = Function(strSql As String)
+                               Dim lst As New List(Of String)
+                               Using dr = New SqlCommand(strSql, cn).ExecuteReader()
+                                   While dr.Read()
+                                       lst.Add(dr.GetString(0))
+                                   End While
+                               End Using
+                               Return String.Join("|", lst)
+                           End Function
+                ' 4 leave the item's shelf bin for the picking bay; the location's stock stays.
+                Assert.Equal("PICK 1 4.0000|WIDGET 0 4.0000", rows("SELECT b.strBinCode + ' ' + CAST(CAST(ISNULL(d.bitPickingBin, 0) AS int) AS varchar) + ' ' + CAST(d.decQty AS varchar) FROM tblPickTicketsDTBin d JOIN tblInvLocBin b ON b.lngId = d.lngBinId ORDER BY b.strBinCode"))
+                Assert.Equal("PICK 4.0000|WIDGET 6.0000", rows("SELECT b.strBinCode + ' ' + CAST(e.decOnHand AS varchar) FROM tblInvExtBin e JOIN tblInvLocBin b ON b.lngId = e.lngBinId WHERE e.strPartNumber = 'WIDGET' ORDER BY b.strBinCode"))
+                Assert.Equal("10.0000|100.0000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'"))
+            End Using
+        End Sub
+
+        Private Shared Sub Invoke(ByVal frm As Object, ByVal name As String, ByVal ParamArray args As Object())
+            frm.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, args)
+        End Sub
+
+    End Class
+
+End Namespace
