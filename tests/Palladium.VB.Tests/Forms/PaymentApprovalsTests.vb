@@ -65,6 +65,21 @@ Namespace Forms
                         End Function)
                     Assert.Equal("Acme Supplies|SUP-77|200.00|200.00", frm.txtVendNumber.Text & "|" & CStr(frm.flxPayments(1, 0)) & "|" & CDec(frm.flxPayments(1, 10)).ToString("0.00") & "|" & frm.nudTotal.Value.ToString("0.00"))
                 End Using
+
+                ' The payment converted from the approval pays the amount approved on the invoice.
+                Using panel As New frmMain_AP
+                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Payments").Tag))
+                End Using
+                Using pay As frmPayments = Application.OpenForms.OfType(Of frmPayments)().Single()
+                    DialogPlay.Play(Sub() pay.btnConvert.PerformClick(),
+                        Function(dlg)
+                            Dim picker = TryCast(dlg, frmPaymentApprovalPicker)
+                            If picker Is Nothing Then Return False
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Equal("Acme Supplies|SUP-77|200.00", pay.txtVendNumber.Text & "|" & CStr(pay.flxPayments(1, 0)) & "|" & CDec(pay.flxPayments(1, 11)).ToString("0.00"))
+                End Using
                 mSystemVariables.MainForm = Nothing
             End Using
 
