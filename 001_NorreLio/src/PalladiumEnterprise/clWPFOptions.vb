@@ -297,8 +297,8 @@ Namespace NorreLio.PalladiumEnterprise
             Try
                 C1DockingTab1.TabAreaBackColor = Color.FromArgb(125, 132, 138)
                 C1DockingTab1.TabStyle = TabStyleEnum.VisualStudio
-                C1DockingTab1.VisualStyle = VisualStyle.Custom
-                C1DockingTab1.VisualStyleBase = VisualStyle.Custom
+                C1DockingTab1.VisualStyle = C1.Win.C1Command.VisualStyle.Custom
+                C1DockingTab1.VisualStyleBase = C1.Win.C1Command.VisualStyle.Custom
                 For Each dockTabPage As C1.Win.C1Command.C1DockingTabPage In C1DockingTab1.TabPages
                     dockTabPage.TabBackColor = Color.FromArgb(125, 132, 138)
                     dockTabPage.TabForeColorSelected = Color.Black
@@ -439,7 +439,7 @@ Namespace NorreLio.PalladiumEnterprise
                         ' The journal is dated with the session date, not with any disposal date.
                         journalform.dtpDate.Value = mSysVariables.dteSessionDate
                         journalform.Hide()
-                        journalform.ShowDialoag()
+                        journalform.ShowDialog()
 
 
                     End If
@@ -489,7 +489,7 @@ Namespace NorreLio.PalladiumEnterprise
                 ' Unlike the disposal journals, this one is dated with DepreciateDate.
                 journalform.dtpDate.Value = DepreciateDate
                 journalform.Hide()
-                journalform.ShowDialoag()
+                journalform.ShowDialog()
             End If
         End Sub
 
@@ -621,7 +621,7 @@ Namespace NorreLio.PalladiumEnterprise
                 journalform.flxEntries.Sort(SortFlags.Ascending, 3)
                 journalform.dtpDate.Value = mSysVariables.dteSessionDate
                 journalform.Hide()
-                journalform.ShowDialoag()
+                journalform.ShowDialog()
 
             End If
         End Sub
@@ -709,7 +709,7 @@ Namespace NorreLio.PalladiumEnterprise
                     journalform.flxEntries.Sort(SortFlags.Ascending, 3)
                     journalform.dtpDate.Value = mSysVariables.dteSessionDate
                     journalform.Hide()
-                    journalform.ShowDialoag()
+                    journalform.ShowDialog()
                 End If
 
             End If
@@ -832,7 +832,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                     journalform.dtpDate.Value = mSysVariables.dteSessionDate
                     journalform.Hide()
-                    journalform.ShowDialoag()
+                    journalform.ShowDialog()
 
                 End If
             End If
