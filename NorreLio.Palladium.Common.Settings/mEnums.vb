@@ -584,6 +584,14 @@ Public Module mEnums
         Overbudget = 14
     End Enum
 
+    ''' <summary>
+    ''' The change a manufacturing job's authorisation is kept for (clAuthTrack.ChangeType): an
+    ''' adjusted job, numbered as clAuthTrack's adjust.
+    ''' </summary>
+    Public Enum PL_TransType
+        MJ_Adjust = 12
+    End Enum
+
     Public Enum AuthType
         Sales = 0
         Purchases = 1

@@ -64,6 +64,9 @@ namespace Palladium.DAL
         [DataMember(IsRequired = false)]
         public int intRowId { get; set; }
 
+        /// <summary>A bin row the job form sends to the bin picker; the form drops these when a line's location changes.</summary>
+        public bool bitGotoBin { get; set; }
+
         /// <summary>
         /// Together with intRowId, this ties the bin row to a line of the document named by
         /// strDocId.

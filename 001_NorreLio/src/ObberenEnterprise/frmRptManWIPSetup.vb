@@ -371,10 +371,10 @@ Public Class frmRptManWIPSetup
     ''' </summary>
     Private Sub RefreshFormItems()
         Try
-            With mSystemVariables
+            With mSystemVariables.cn
                 ' Opens the shared connection if needed. The Finally block closes it even if it
                 ' was already open before this call.
-                If .cn.State <> ConnectionState.Open Then .cn.Open()
+                If .State <> ConnectionState.Open Then .Open()
             End With
 
             ' BeginUpdate is paired with EndUpdate in Finally, so an error or early exit still
@@ -505,8 +505,8 @@ Public Class frmRptManWIPSetup
     ''' </summary>
     Private Sub RefreshFormJobs()
         Try
-            With mSystemVariables
-                If .cn.State <> ConnectionState.Open Then .cn.Open()
+            With mSystemVariables.cn
+                If .State <> ConnectionState.Open Then .Open()
             End With
             Dim cmd As New SqlCommand
             cmd.Connection = mSystemVariables.cn
@@ -553,8 +553,8 @@ Public Class frmRptManWIPSetup
 
     Private Sub RefreshFormCustomers()
         Try
-            With mSystemVariables
-                If .cn.State <> ConnectionState.Open Then .cn.Open()
+            With mSystemVariables.cn
+                If .State <> ConnectionState.Open Then .Open()
             End With
             Dim cmd As New SqlCommand
             cmd.Connection = mSystemVariables.cn
@@ -615,8 +615,8 @@ Public Class frmRptManWIPSetup
 
     Private Sub RefreshFormWorkCentres()
         Try
-            With mSystemVariables
-                If .cn.State <> ConnectionState.Open Then .cn.Open()
+            With mSystemVariables.cn
+                If .State <> ConnectionState.Open Then .Open()
             End With
             Dim cmd As New SqlCommand
             cmd.Connection = mSystemVariables.cn

@@ -77,8 +77,8 @@ Partial Public Class frmManufactureJobs
 
                 'Check qty change
                 Dim decLastQuantity As Decimal = flxInventory.Item(Row, 8)
-                ' These are this line's bin allocations, matched by the row's header row id.
-                Dim serialQuantities As List(Of Global.Palladium.DAL.InvBinExt) = listInvBinExtRowId.Where(Function(o) o.intHeaderRowId = RowId(Row)).ToList()
+                ' These are this line's bin allocations, matched by the row's record number (column 21).
+                Dim serialQuantities As List(Of Global.Palladium.DAL.InvBinExt) = listInvBinExtRowId.Where(Function(o) o.intRowId = flxInventory(Row, 21)).ToList()
                 Dim FMT As New frmSerialNumbers(False, txtDocNumber.Text, Row, CStr(flxInventory.Item(Row, 2)), CStr(flxInventory.Item(Row, 4)), decLastQuantity, Min, Max, Format, MethodOff, SerialType, ExpiryDateExists, Authad, frmSerialNumbers.TranType.InvManufactureAssembly, "", "", dimensionCode, dimensionPath, False, False, False, False, CStr(flxInventory.Item(Row, 17)), False, serialQuantities, False, False, False, "", 0, False, 1, Date.MinValue, 1)
                 FMT.lstSerialNum = serialNumbers
                 'manufacturing reversal

@@ -391,12 +391,12 @@ Partial Public Class frmManufactureJobs
 
     Private Sub Panel_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Panel3.DragDrop
         'Files
-        FileDragDrop(sender, e, strTempGuid, btnFiles)
+        clCommonFunctions.FileDragDrop(sender, e, strTempGuid, btnFiles)
     End Sub
 
     Private Sub Panel_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Panel3.DragEnter
         'Files
-        FileDragEnter(sender, e)
+        clCommonFunctions.FileDragEnter(sender, e)
     End Sub
 
 #End Region

@@ -12,6 +12,8 @@ namespace System.Windows
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
         public string Name { get; set; }
+
+        public object DataContext { get; set; }
     }
 
     public class Window : Controls.ContentControl

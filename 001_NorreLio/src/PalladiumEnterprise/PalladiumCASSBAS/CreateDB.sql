@@ -898,7 +898,7 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [bitNonIntegratedChanged] bit NULL DEFAULT 0,
     [intDecimalQuantity] int NULL DEFAULT 0,
     [bitManScaleRead] bit NULL DEFAULT 0,
-    [strManScaleFolder] nvarchar(100) NULL,
+    [strManScaleFolder] nvarchar(100) NULL DEFAULT '',
     [bitManOverUnder] bit NULL DEFAULT 0,
     [intManAuthReq] int NULL DEFAULT 0,
     [bitAPToMDaP] bit NULL DEFAULT 0,
