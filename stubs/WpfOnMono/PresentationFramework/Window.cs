@@ -24,6 +24,11 @@ namespace System.Windows
         {
         }
 
+        public void Show()
+        {
+            throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");
+        }
+
         public bool? ShowDialog()
         {
             throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");

@@ -38,6 +38,8 @@ Namespace Forms
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             ' The program's start makes the WPF application the panels' session check looks through.
             If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
+            ' No login ran here, so no user session was started (a start test's session is not this company's).
+            Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
             Dim strJob As String = Nothing
             Using main As New frmMain
