@@ -202,6 +202,7 @@ namespace Palladium.DAL
                             trans.decOtherValue3 = sqlReader1.GetDecimal(sqlReader1.GetOrdinal("decOtherValue3"));
                             trans.decOtherValue4 = sqlReader1.GetDecimal(sqlReader1.GetOrdinal("decOtherValue4"));
                             trans.decOtherValue5 = sqlReader1.GetDecimal(sqlReader1.GetOrdinal("decOtherValue5"));
+                            trans.intNo = returnList.FindAll(h => h.strAssetCode == trans.strAssetCode).Count + 1;
 
                             returnList.Add(trans);
                         }

@@ -36,6 +36,12 @@ namespace Palladium.DAL
         public Nullable<decimal> decOtherValue5 { get; set; }
 
         /// <summary>
+        /// The run this row belongs to among the asset's history rows (1 the first), as
+        /// DepreciationHistory_Search numbers them in its order (lngID); 0 on a row not read by it.
+        /// </summary>
+        public int intNo { get; set; }
+
+        /// <summary>
         /// Not a DataMember, so the asset list is dropped on serialization and is null after
         /// transfer.
         /// </summary>

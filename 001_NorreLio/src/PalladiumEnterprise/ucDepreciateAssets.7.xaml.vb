@@ -46,9 +46,9 @@ Partial Public Class ucDepreciateAssets
                 If listObject.Count > 0 Then
 
                     Dim lstTemp As List(Of DepreciationHistory)
-                    ' Only history rows whose start date is on or after the target date count
+                    ' Only history rows dated on or after the target date count
                     ' towards the amount already depreciated.
-                    lstTemp = listObject.FindAll(Function(t As DepreciationHistory) t.dteDateFrom >= dteDepreciateTo)
+                    lstTemp = listObject.FindAll(Function(t As DepreciationHistory) t.dteDepreciationDate >= dteDepreciateTo)
 
                     Dim decOtherValueToDepreciate As Decimal = 0
 
@@ -86,7 +86,7 @@ Partial Public Class ucDepreciateAssets
                     If companyOptions.intDepreciationCalculationMethod = 1 Then
                         decOtherValueCurrent = objAsset.decDepreciableValue / intMethodDays
                     ElseIf companyOptions.intDepreciationCalculationMethod = 2 Then
-                        Dim intDaysSince As Long = DateDiff(DateInterval.Day, asset.dteDepreciateFrom, dteDepreciateTo) + 1
+                        Dim intDaysSince As Long = DateDiff(DateInterval.Day, CDate(asset.dteDepreciateFrom), dteDepreciateTo) + 1
 
                         ' The day count cancels out. For example, 1000 / 3 * 3 gives 999.99…,
                         ' which the rounding below turns back into 1000.00.

@@ -75,7 +75,7 @@ Namespace NorreLio.PalladiumEnterprise
 
 
                     ' The form is shown while invisible so its fields and grid can be filled
-                    ' before the user sees it. It is hidden again before ShowDialoag.
+                    ' before the user sees it. It is hidden again before ShowDialog.
                     frmJrnl.Visible = False
                     frmJrnl.Show()
                     frmJrnl.txtComment.Text = "Asset Depreciation"
@@ -109,7 +109,7 @@ Namespace NorreLio.PalladiumEnterprise
                     frmJrnl.dtpDate.Value = CDate(dtpDepreciateDate.EditValue)
 
                     frmJrnl.Hide()
-                    frmJrnl.ShowDialoag()
+                    frmJrnl.ShowDialog()
 
                 End If
 
@@ -295,7 +295,7 @@ Namespace NorreLio.PalladiumEnterprise
                         frmJrnl.dtpDate.Value = CDate(dtpDepreciateDate.EditValue)
 
                         frmJrnl.Hide()
-                        frmJrnl.ShowDialoag()
+                        frmJrnl.ShowDialog()
 
                     End If
 

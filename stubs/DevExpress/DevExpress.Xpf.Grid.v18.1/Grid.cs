@@ -370,6 +370,7 @@ namespace DevExpress.Xpf.Grid
     public class GridControl : DataControlBase
     {
         public bool ShowBorder { get; set; } = true;
+        public DataControlDetailDescriptor DetailDescriptor { get; set; }
         public ContextMenu GridContextMenu { get; set; }
 
         public void GroupBy(string fieldName) => GroupBy(Columns[fieldName]);
