@@ -12,6 +12,8 @@ namespace System.Windows
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
         public string Name { get; set; }
+
+        public object DataContext { get; set; }
     }
 
     public class Window : Controls.ContentControl
@@ -20,6 +22,11 @@ namespace System.Windows
 
         public void Hide()
         {
+        }
+
+        public void Show()
+        {
+            throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");
         }
 
         public bool? ShowDialog()
