@@ -119,6 +119,7 @@ Partial Public Class frmWHStockPick
                         HasItem = True
                     Else
                         flxSales.Rows.Remove(i)
+                        Continue For
                     End If
                     ' A line flagged in column 9 with a positive quantity in column 6 needs
                     ' serials assigned. The error is raised only when column 12 is zero or more.

@@ -22,73 +22,8 @@ Namespace Forms
 
         <Fact>
         Public Sub PickTicketIsPickedIntoThePickingBin()
-            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
-                dir = dir.Parent
-            Loop
-            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
-            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
-            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitInactive) VALUES ('MAIN', 'WIDGET', 'Widget shelf', 0, 0), ('MAIN', 'PICK', 'Picking bay', 1, 0)")
-            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1), ('WIDGET', 'MAIN', 2, 0, 0, 0, 1, 0)")
-            batches.Add("UPDATE tblCustomers SET strCustCategory = 'GENERAL', strPricelist = 'REGULAR'")
-            batches.Add("INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, strUserName, strReference, decTotal, intDept) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-15', '2026-06-20', 'Administrator', 'PO 77', 125, 0)")
-            batches.Add("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, bitDelCost, bitDiscountTax) VALUES ('SO-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 5, 'Each', 1, 0, 0)")
-            ' The order's ticket as the pick tickets' issue writes it.
-            batches.Add("INSERT INTO tblPickTickets (strPkTkDocID, dteJournalDate, bitPicked, strOrdDocID, bitCleared, bitDA, strCustName, strReference, dteRequired, strUserName, bitPrinted, intDocType, decTotal, bitStockTransferred, dteSystemDate) VALUES ('TK-000000001', '2026-06-15', 0, 'SO-000000001', 0, 0, 'Blue Bay Traders', 'PO 77', '2026-06-20', 'Administrator', 0, 1, 125, 0, '2026-06-15')")
-            batches.Add("INSERT INTO tblPickTicketsDT (strPkTkDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyPicked, strUnit, intType) VALUES ('TK-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 0, 'Each', 1)")
-            Dim strCompany As String = server.CreateCompany(batches.ToArray())
-            mSysVariables.PL_CurrentConnectionString = strCompany
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.cn = New SqlConnection(strCompany)
-            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .IsAdmin = True}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
-            mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
-
-            Dim lstErrors As New List(Of String)
-            Dim strLine As String = "", blnRecorded As Boolean = False
-            Using main As New frmMain
-                mSystemVariables.MainForm = main
-                DialogPlay.Play(Sub()
-                                    Using panel As New frmMain_Warehouse
-                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Stock Pick").Tag))
-                                    End Using
-                                    Using frm As frmWHStockPick = Application.OpenForms.OfType(Of frmWHStockPick)().Single()
-                                        frm.btnConvert.PerformClick()
-                                        strLine = String.Join("|", frm.txtSONumber.Text, frm.flxSales(1, 1), frm.flxSales(1, 4), frm.flxSales(1, 7))
-                                        ' 4 of the 5 are picked.
-                                        Assert.True(frm.flxSales.StartEditing(1, 6))
-                                        frm.flxSales.Editor.Text = "4"
-                                        frm.flxSales.FinishEditing(False)
-                                        frm.btnRecord.PerformClick()
-                                        blnRecorded = Not frm.btnRecord.Enabled
-                                    End Using
-                                End Sub,
-                                Function(dlg)
-                                    If TypeOf dlg Is frmSalesDocPicker Then
-                                        Dim picker As frmSalesDocPicker = CType(dlg, frmSalesDocPicker)
-                                        picker.flxPicker(1, 0) = True
-                                        Invoke(picker, "flxPicker_AfterEdit", picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
-                                        Invoke(picker, "OK_Button_Click", picker.OK_Button, EventArgs.Empty)
-                                        Return True
-                                    End If
-                                    If Not TypeOf dlg Is frmErrorDialog Then Return False
-                                    lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
-                                    dlg.Close()
-                                    Return True
-                                End Function)
-                mSystemVariables.MainForm = Nothing
-            End Using
-            Assert.Empty(lstErrors)
-            Assert.Equal("SO-000000001|WIDGET|5.0000|WIDGET", strLine)
-            Assert.True(blnRecorded)
+            Dim strCompany As String = MakeCompany()
+            Assert.Equal({"SO-000000001|WIDGET|5.0000|WIDGET", "recorded"}, Pick(strCompany))
 
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
@@ -109,6 +44,92 @@ Namespace Forms
                 Assert.Equal("10.0000|100.0000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'"))
             End Using
         End Sub
+
+        ''' <summary>A customer on credit hold gets no stock pick: the ticket does not load, and recording the empty form is refused.</summary>
+        <Fact>
+        Public Sub CustomerOnCreditHoldIsRefused()
+            Dim strCompany As String = MakeCompany("UPDATE tblCustomers SET bitCreditHold = 1 WHERE strCustName = 'Blue Bay Traders'")
+            Assert.Equal({"Customer is on credit hold. No further stock picks can be made to this Customer.", "|||", "Please Enter at Least 1 Valid Line to Continue.", "not recorded"}, Pick(strCompany))
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Assert.Equal("0|0", CStr(New SqlCommand("SELECT CAST(CAST(bitPicked AS int) AS varchar) + '|' + CAST((SELECT COUNT(*) FROM tblPickTicketsDTBin) AS varchar) FROM tblPickTickets WHERE strPkTkDocID = 'TK-000000001'", cn).ExecuteScalar()))
+            End Using
+        End Sub
+
+        ''' <summary>The sample company with 10 widgets on their shelf bin in MAIN, a picking bay there, and an order's ticket for 5 of them.</summary>
+        Private Function MakeCompany(ByVal ParamArray extra As String()) As String
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitInactive) VALUES ('MAIN', 'WIDGET', 'Widget shelf', 0, 0), ('MAIN', 'PICK', 'Picking bay', 1, 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1), ('WIDGET', 'MAIN', 2, 0, 0, 0, 1, 0)")
+            batches.Add("UPDATE tblCustomers SET strCustCategory = 'GENERAL', strPricelist = 'REGULAR'")
+            batches.Add("INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, strUserName, strReference, decTotal, intDept) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-15', '2026-06-20', 'Administrator', 'PO 77', 125, 0)")
+            batches.Add("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, bitDelCost, bitDiscountTax) VALUES ('SO-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 5, 'Each', 1, 0, 0)")
+            ' The order's ticket as the pick tickets' issue writes it.
+            batches.Add("INSERT INTO tblPickTickets (strPkTkDocID, dteJournalDate, bitPicked, strOrdDocID, bitCleared, bitDA, strCustName, strReference, dteRequired, strUserName, bitPrinted, intDocType, decTotal, bitStockTransferred, dteSystemDate) VALUES ('TK-000000001', '2026-06-15', 0, 'SO-000000001', 0, 0, 'Blue Bay Traders', 'PO 77', '2026-06-20', 'Administrator', 0, 1, 125, 0, '2026-06-15')")
+            batches.Add("INSERT INTO tblPickTicketsDT (strPkTkDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyPicked, strUnit, intType) VALUES ('TK-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 0, 'Each', 1)")
+            batches.AddRange(extra)
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Return strCompany
+        End Function
+
+        ''' <summary>Opens Stock Pick from the Warehouse panel, converts the ticket, picks 4 and records; gives the ticket's line as loaded, the errors shown and whether it was recorded.</summary>
+        Private Function Pick(ByVal strCompany As String) As List(Of String)
+            Dim lstShown As New List(Of String)
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Warehouse
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Stock Pick").Tag))
+                                    End Using
+                                    Using frm As frmWHStockPick = Application.OpenForms.OfType(Of frmWHStockPick)().Single()
+                                        frm.btnConvert.PerformClick()
+                                        lstShown.Add(String.Join("|", frm.txtSONumber.Text, frm.flxSales(1, 1), frm.flxSales(1, 4), frm.flxSales(1, 7)))
+                                        ' 4 of the 5 are picked.
+                                        If frm.flxSales.StartEditing(1, 6) Then
+                                            frm.flxSales.Editor.Text = "4"
+                                            frm.flxSales.FinishEditing(False)
+                                        End If
+                                        frm.btnRecord.PerformClick()
+                                        lstShown.Add(If(frm.btnRecord.Enabled, "not recorded", "recorded"))
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    If TypeOf dlg Is frmSalesDocPicker Then
+                                        Dim picker As frmSalesDocPicker = CType(dlg, frmSalesDocPicker)
+                                        picker.flxPicker(1, 0) = True
+                                        Invoke(picker, "flxPicker_AfterEdit", picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
+                                        Invoke(picker, "OK_Button_Click", picker.OK_Button, EventArgs.Empty)
+                                        Return True
+                                    End If
+                                    If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                    lstShown.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                    dlg.Close()
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Return lstShown
+        End Function
 
         Private Shared Sub Invoke(ByVal frm As Object, ByVal name As String, ByVal ParamArray args As Object())
             frm.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, args)
