@@ -87,7 +87,7 @@ Public Class arCustAgedRGSum
 
         ' Both branches set the mode on every row, so a row never inherits the previous row's
         ' setting.
-        If Not ActivateWrap.Value Then
+        If CBool(ActivateWrap.Value) = False Then
             Name1.WrapMode = WrapMode.NoWrap
             Description1.WrapMode = WrapMode.NoWrap
         Else

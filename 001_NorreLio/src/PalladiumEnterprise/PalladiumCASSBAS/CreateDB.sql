@@ -23472,6 +23472,29 @@ BEGIN
 END
 GO
 
+-- The inventory quantities reports (001 frmRptInvQty, frmRptInvQtyLoc): an item's quantity still to
+-- come into a location on open transfer orders, and on transfers sent to it and not yet received
+-- (goods in transit). @AllLocations 0 counts the one location, else every location.
+CREATE FUNCTION [dbo].[GetTransferOrders] (@PartNumber nvarchar(100), @LocName nvarchar(255), @AllLocations int = 0)
+RETURNS decimal(19,4)
+AS
+BEGIN
+    RETURN ISNULL((SELECT SUM(ISNULL(d.[decQtyRemaining], 0)) FROM [dbo].[tblInvTrfOrdDocDT] d
+        INNER JOIN [dbo].[tblInvTrfOrdDoc] h ON h.[strInvTrfOrdDocID] = d.[strInvTrfOrdDocID]
+        WHERE d.[strPartNumber] = @PartNumber AND ISNULL(h.[bitCleared], 0) = 0 AND (ISNULL(@AllLocations, 0) <> 0 OR h.[strToLocName] = @LocName)), 0);
+END
+GO
+
+CREATE FUNCTION [dbo].[GetGoodsInTransit] (@PartNumber nvarchar(100), @LocName nvarchar(255), @AllLocations int = 0)
+RETURNS decimal(19,4)
+AS
+BEGIN
+    RETURN ISNULL((SELECT SUM(ISNULL(d.[decQty], 0)) FROM [dbo].[tblInvTrfDocDT] d
+        INNER JOIN [dbo].[tblInvTrfDoc] h ON h.[strTrfDocID] = d.[strTrfDocID]
+        WHERE d.[strPartNumber] = @PartNumber AND ISNULL(h.[bitCleared], 0) = 0 AND (ISNULL(@AllLocations, 0) <> 0 OR h.[strToLoc] = @LocName)), 0);
+END
+GO
+
 -- ===================== Bin quantity checks and repairs (001 frmInvCountNew, frmDataChecks) =====================
 -- The item locations kept in bins whose bin quantities do not add up to the quantity on hand.
 CREATE PROCEDURE [dbo].[CheckBinMismatched]

@@ -1,0 +1,39 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' Data set of the inventory quantities summary reports (arInvQtySum, arInvQtySumLoc): table
+''' tblInvQty, one row per item, in the column order frmRptInvQty and frmRptInvQtyLoc fill it.
+''' </summary>
+Public Class dsInvQtySum
+    Inherits System.Data.DataSet
+
+    Private ReadOnly _tblInvQty As System.Data.DataTable
+
+    Public Sub New()
+        Me.DataSetName = "dsInvQtySum"
+        _tblInvQty = New System.Data.DataTable("tblInvQty")
+        _tblInvQty.Columns.Add("PartNumber", GetType(String))
+        _tblInvQty.Columns.Add("Description", GetType(String))
+        _tblInvQty.Columns.Add("TotalOnHand", GetType(Decimal))
+        _tblInvQty.Columns.Add("MinLevel", GetType(Decimal))
+        _tblInvQty.Columns.Add("OnOrder", GetType(Decimal))
+        _tblInvQty.Columns.Add("OnSO", GetType(Decimal))
+        _tblInvQty.Columns.Add("ToOrder", GetType(Decimal))
+        _tblInvQty.Columns.Add("Grouping", GetType(String))
+        _tblInvQty.Columns.Add("Manufacture", GetType(Decimal))
+        _tblInvQty.Columns.Add("MaxLevel", GetType(Decimal))
+        _tblInvQty.Columns.Add("MinQty", GetType(Decimal))
+        _tblInvQty.Columns.Add("EconomicOrderQty", GetType(Decimal))
+        _tblInvQty.Columns.Add("MinimumOrderQuantity", GetType(Decimal))
+        _tblInvQty.Columns.Add("MinimumLevel", GetType(Decimal))
+        _tblInvQty.Columns.Add("TransferOrder", GetType(Decimal))
+        _tblInvQty.Columns.Add("GoodsInTransit", GetType(Decimal))
+        Me.Tables.Add(_tblInvQty)
+    End Sub
+
+    Public ReadOnly Property tblInvQty As System.Data.DataTable
+        Get
+            Return _tblInvQty
+        End Get
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,116 @@
+' The AR and AP panels' reports (frmMain_AR, frmMain_AP): customer aged, customer and vendor
+' transactions, each opened from its panel item as the landing page
+' does and run from its setup on the sample company (CreateDB + InstallCompany) with posted
+' documents: Blue Bay Traders owes 115.00 on a June invoice and 150.00 on an April one (200.00 less
+' a receipt of 50.00); Acme Supplies is owed 230.00 on a June supplier invoice. The reports' totals
+' agree with the customer's and vendor's balances.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Reports
+
+    <Collection("VBSqlServer")>
+    Public Class ReceivablesPayablesReportsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        Private Sub CreateSample()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblCustTrans (lngCustTrID, strCustName, dteSystemDate, dteJournalDate, strUserName, strInvDocID, strInvDepNumber, intTransType, decInvAmount, strCurrency, bitIsForeign, decExchange, bitSettled, dteDueDate) VALUES " &
+                        "(1, 'Blue Bay Traders', '2026-06-01', '2026-06-01', 'Administrator', 'INV-000000001', 'Order 77', 1, 115, 'ZAR', 0, 1, 0, '2026-07-01'), " &
+                        "(2, 'Blue Bay Traders', '2026-04-01', '2026-04-01', 'Administrator', 'INV-000000002', 'Order 70', 1, 200, 'ZAR', 0, 1, 0, '2026-05-01')")
+            batches.Add("INSERT INTO tblCustTransDT (dteJournalDate, lngCustTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES " &
+                        "('2026-06-01', 1, 115, 1, 0, 0, 0, 115), ('2026-04-01', 2, 200, 1, 0, 0, 0, 200), ('2026-05-20', 2, -50, 2, 0, 0, 0, 200)")
+            batches.Add("UPDATE tblCustomers SET decBalDue = 265 WHERE strCustName = 'Blue Bay Traders'")
+            batches.Add("INSERT INTO tblVendTrans (lngVendTrID, strVendName, dteSystemDate, dteJournalDate, strUserName, strInvPDocID, strInvDepNumber, intTransType, decInvAmount, strCurrency, bitIsForeign, decExchange, bitSettled, dteDueDate) " &
+                        "VALUES (1, 'Acme Supplies', '2026-06-01', '2026-06-01', 'Administrator', 'PI-000000001', 'A-1001', 1, 230, 'ZAR', 0, 1, 0, '2026-07-01')")
+            batches.Add("INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 230, 1, 0, 0, 0, 230)")
+            batches.Add("UPDATE tblVendors SET decBalDue = 230 WHERE strVendName = 'Acme Supplies'")
+            batches.Add("UPDATE tblCoOpts SET intRecPeriod1 = 30, intRecPeriod2 = 60, intRecPeriod3 = 90, intPayPeriod1 = 30, intPayPeriod2 = 60, intPayPeriod3 = 90")
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_ReportTimeout = 90
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+        End Sub
+
+        ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, its viewer opens).</summary>
+        Private Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
+            Dim lvw As ListView = DirectCast(panel.Controls.Find("lvwReports", True)(0), ListView)
+            Dim strTag As String = CStr(lvw.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text.Contains(strItem)).Tag)
+            Assert.StartsWith(GetType(TViewer).Name, strTag)
+            Dim viewer As TViewer = DirectCast(Activator.CreateInstance(GetType(TViewer), True), TViewer)
+            Dim strError As String = ReportSetupRun.ShowWithSetup(Of TSetup)(viewer, choose)
+            Assert.True(strError Is Nothing, GetType(TViewer).Name & ": " & strError)
+            Return viewer
+        End Function
+
+        Private Shared Function Rows(ByVal table As DataTable, ByVal strFormat As String, ParamArray strColumns() As String) As String()
+            Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Format(strFormat, strColumns.Select(Function(c) r(c)).ToArray())).ToArray()
+        End Function
+
+        <Fact>
+        Public Sub AgedAndTransactionReportsAgreeWithTheBalances()
+            CreateSample()
+            Using main As New frmMain, ar As New frmMain_AR, ap As New frmMain_AP
+                mSystemVariables.MainForm = main
+                Try
+                    ' Customer aged, summary by due date as at 15 June: INV1 is not due yet, INV2
+                    ' is 45 days overdue (31 - 60).
+                    Using frm = OpenReport(Of frmRptCustAgedR, frmRptCustAgedRSet)(ar, "Aged", Sub(s) s.optSummary.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arCustAgedRGSum)(frm, "aReportG")
+                        Assert.Equal({"Blue Bay Traders 265.00 115.00 0.00 150.00 0.00 0.00"}, Rows(rpt.DsCustAgedRGSum1.Tables("tblCustomerAged"), "{0} {1:0.00} {2:0.00} {3:0.00} {4:0.00} {5:0.00} {6:0.00}", "Name", "AmountTotal", "Amount1", "Amount2", "Amount3", "Amount4", "Amount5"))
+                        Assert.Equal("31 - 60 Over", rpt.Period3.Value)
+                        Assert.True(frm.Viewer1.Document.Pages.Count > 0)
+                    End Using
+                    ' The detail lists each open line: the April invoice with its receipt.
+                    Using frm = OpenReport(Of frmRptCustAgedR, frmRptCustAgedRSet)(ar, "Aged", Sub(s) s.optDetail.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arCustAgedRG)(frm, "aReportDTG")
+                        Assert.Equal({"INV-000000001 115.00 115.00", "INV-000000002 -50.00 0.00", "INV-000000002 200.00 0.00"}, Rows(rpt.DsCustAgedRG1.Tables("tblCustomerAged"), "{0} {1:0.00} {2:0.00}", "DocNumber", "AmountTotal", "Amount1").OrderBy(Function(s) s, StringComparer.Ordinal))
+                    End Using
+                    ' Customer transactions for the year: balance forward, the postings, the running balance.
+                    Using frm = OpenReport(Of frmRptCustTrans, frmRptCustTransSetup)(ar, "Transactions",
+                        Sub(s)
+                            s.optAll.Checked = True
+                            s.dtpFrom.Value = #1/1/2026#
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCustTran)(frm, "aReport")
+                        Assert.Equal({"Blue Bay Traders Balance Forward 0.00", "Blue Bay Traders Invoice 200.00", "Blue Bay Traders Receipt 150.00", "Blue Bay Traders Invoice 265.00"},
+                                     Rows(rpt.DsCustTran1.Tables("CustomerTransactions"), "{0} {1} {2:0.00}", "Customername", "Transaction", "Balance").Where(Function(s) s.StartsWith("Blue Bay")).ToArray())
+                    End Using
+                    ' Vendor transactions.
+                    Using frm = OpenReport(Of frmRptVendorTrans, frmRptVendorTransSetup)(ap, "Transactions",
+                        Sub(s)
+                            s.optAll.Checked = True
+                            s.dtpFrom.Value = #1/1/2026#
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arVendorTran)(frm, "aReport")
+                        Assert.Equal({"Acme Supplies Invoice 230.00 230.00"}, Rows(rpt.DsCustTran1.Tables("CustomerTransactions"), "{0} {1} {2:0.00} {3:0.00}", "Customername", "Transaction", "Credit", "Balance").Where(Function(s) s.StartsWith("Acme") AndAlso Not s.Contains("Forward")).ToArray())
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
