@@ -174,6 +174,10 @@ namespace System.Windows.Controls
     {
     }
 
+    public class ToolBarTray : global::System.Windows.FrameworkElement
+    {
+    }
+
     public class UserControl : global::System.Windows.Controls.ContentControl
     {
     }

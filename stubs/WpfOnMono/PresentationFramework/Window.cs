@@ -1,7 +1,7 @@
 // Stand-in for PresentationFramework (WPF) under Mono, which has no WPF: the types that classes of
 // the program derive from or hold, and the members its WinForms code calls. No WPF application
 // runs here: Application.Current stays as the program sets it, its window list is empty, and a
-// WPF window cannot be shown (ShowDialog throws, as the program's own error handling expects of a
+// WPF window cannot be shown (Show and ShowDialog throw, as the program's own error handling expects of a
 // failing window).
 using System.Collections;
 
@@ -12,6 +12,8 @@ namespace System.Windows
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
         public string Name { get; set; }
+
+        public object DataContext { get; set; }
     }
 
     public class Window : Controls.ContentControl
@@ -23,6 +25,11 @@ namespace System.Windows
         }
 
         public bool? ShowDialog()
+        {
+            throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");
+        }
+
+        public void Show()
         {
             throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");
         }

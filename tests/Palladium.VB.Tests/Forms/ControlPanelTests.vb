@@ -1,0 +1,90 @@
+' 001's control panel (frmMain_Control, opened in frmMain's panel as its company tree's Control
+' node opens it) and the tools its items run, against the sample company (CreateDB + InstallCompany)
+' on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class ControlPanelTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        ''' <summary>The panel as frmMain shows it for the session's user; runs the item tagged strTag as a double-click does.</summary>
+        Private Shared Sub RunItem(ByVal strTag As String, ByVal [step] As Func(Of Form, Boolean))
+            ' The WPF application frmMain's constructor makes (in a release build), whose window list the items read.
+            Dim wpfApp As Type = Type.GetType("System.Windows.Application, PresentationFramework, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35", True)
+            If wpfApp.GetProperty("Current").GetValue(Nothing) Is Nothing Then Activator.CreateInstance(wpfApp)
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            Using main As New frmMain, panel As New frmMain_Control
+                mSystemVariables.MainForm = main
+                panel.TopLevel = False
+                panel.FormBorderStyle = FormBorderStyle.None
+                panel.Dock = DockStyle.Fill
+                main.pnlMain.Controls.Add(panel)
+                DialogPlay.Play(Sub()
+                                    panel.Show()
+                                    ' frmMain is not on screen here: the panel's Load is raised as the shown panel raises it.
+                                    GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, {EventArgs.Empty})
+                                    Assert.NotNull(panel.DefaultOptions) ' Load ran to its end
+                                    Dim h As IntPtr = panel.lvwMenu.Handle ' Mono selects a list's item once the list has its window
+                                    panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) CStr(i.Tag) = strTag).Selected = True
+                                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel.lvwMenu, {EventArgs.Empty})
+                                End Sub, [step])
+                mSystemVariables.MainForm = Nothing
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub DataCheckCorrectsTheBinsToTheItemsOnHand()
+            ' 10 on hand at MAIN, its bins holding 6 (the default bin M1) and 1.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'Each', 1, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 10, 0, 10, 0, 25, 0)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0), ('MAIN', 'M2', 'Top shelf', 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 6, 0, 6, 1, 1), ('WID-1', 'MAIN', 2, 1, 0, 1, 1, 0)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstSeen As New List(Of String)
+            Dim answer As Func(Of Form, Boolean) = Nothing
+            answer = Function(dlg)
+                         Dim frm As frmDataCheck = TryCast(dlg, frmDataCheck)
+                         If frm IsNot Nothing Then
+                             frm.TabControl1.SelectedTab = frm.TabPage5
+                             DialogPlay.Play(Sub() frm.btnCorrectBinQuntity.PerformClick(), answer)
+                             frm.OK_Button.PerformClick()
+                             Return True
+                         End If
+                         If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                         lstSeen.Add(dlg.Text)
+                         dlg.DialogResult = DialogResult.Yes
+                         Return True
+                     End Function
+            RunItem("Check Data Integrity", answer)
+            Assert.Equal(2, lstSeen.Count) ' asked, then told it is done
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(decOnHand AS varchar) FROM tblInvExtBin WHERE strPartNumber = 'WID-1' ORDER BY lngBinId", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Dim lstBins As New List(Of Decimal)
+                    While dr.Read()
+                        lstBins.Add(CDec(dr(0)))
+                    End While
+                    Assert.Equal({9D, 1D}, lstBins) ' the default bin takes the difference
+                End Using
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
