@@ -33,11 +33,6 @@ namespace System.Windows
         {
             throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");
         }
-
-        public void Show()
-        {
-            throw new PlatformNotSupportedException("WPF windows cannot be shown under Mono.");
-        }
     }
 
     public enum ShutdownMode
