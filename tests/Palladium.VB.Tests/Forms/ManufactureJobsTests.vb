@@ -1,7 +1,7 @@
 ' 001's manufacturing jobs (frmManufactureJobs): the Manufacturing panel's Process Jobs item, double-
 ' clicked as the panel's own handler reads its code, opens a new job; a bill of materials is added
 ' (frmInvItemBOM), its operations and components generated for the quantity to make, and the job is
-' recorded under the next JB number, against the sample company (CreateDB + InstallCompany) on the
+' recorded under the next JB number, then adjusted in place, against the sample company (CreateDB + InstallCompany) on the
 ' SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
@@ -21,7 +21,7 @@ Namespace Forms
         End Sub
 
         <Fact>
-        Public Sub ProcessJobsItemRecordsAJobUnderTheNextNumber()
+        Public Sub ProcessJobsItemRecordsAJobUnderTheNextNumberAndAdjustsItInPlace()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "UPDATE tblLastIDs SET lngJBNumber = 7",
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
@@ -55,6 +55,13 @@ Namespace Forms
                                         frm.btnGenerate.PerformClick()
                                         frm.btnRecord.PerformClick()
                                         strJob = frm.txtDocNumber.Text
+                                        ' Adjusted: five tables instead of three, recorded in place.
+                                        frm.btnAdjust.PerformClick()
+                                        Assert.True(frm.flxByProducts.StartEditing(1, 8))
+                                        frm.flxByProducts.Editor.Text = "5"
+                                        frm.flxByProducts.FinishEditing(False)
+                                        frm.btnRecord.PerformClick()
+                                        Assert.Equal(strJob, frm.txtDocNumber.Text)
                                     End Using
                                 End Sub,
                                 Function(dlg)
@@ -75,12 +82,13 @@ Namespace Forms
                 cn.Open()
                 Using cmd As New SqlCommand("SELECT J.intType, J.strWCCode, P.strPartNumber, P.decManQty, (SELECT lngJBNumber FROM tblLastIDs) FROM tblManJob J INNER JOIN tblManJobByProd P ON J.strJBDocID = P.strJBDocID WHERE J.strJBDocID = 'JB-000000008'", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
-                    Assert.Equal("0|WC1|TABLE|3|8", String.Format("{0}|{1}|{2}|{3:0.##}|{4}", dr(0), dr(1), dr(2), dr(3), dr(4)))
+                    Assert.Equal("0|WC1|TABLE|5|8", String.Format("{0}|{1}|{2}|{3:0.##}|{4}", dr(0), dr(1), dr(2), dr(3), dr(4)))
+                    Assert.False(dr.Read())
                 End Using
-                ' Four legs a table, three tables, at the legs' average cost of 5.
+                ' Four legs a table, five tables, at the legs' average cost of 5.
                 Using cmd As New SqlCommand("SELECT strBOMNumber, strPartNumber, strWCCode, decQty, decManQty, decManAmount FROM tblManJobCompInv WHERE strJBDocID = 'JB-000000008'", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
-                    Assert.Equal("TABLE|LEG|WC1|4|12|60", String.Format("{0}|{1}|{2}|{3:0.##}|{4:0.##}|{5:0.##}", dr(0), dr(1), dr(2), dr(3), dr(4), dr(5)))
+                    Assert.Equal("TABLE|LEG|WC1|4|20|100", String.Format("{0}|{1}|{2}|{3:0.##}|{4:0.##}|{5:0.##}", dr(0), dr(1), dr(2), dr(3), dr(4), dr(5)))
                     Assert.False(dr.Read())
                 End Using
                 Using cmd As New SqlCommand("SELECT strWCCode + ': ' + strNotes FROM tblManJobOp WHERE strJBDocID = 'JB-000000008'", cn)
