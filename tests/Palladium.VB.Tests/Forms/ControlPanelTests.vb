@@ -85,6 +85,61 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ConversionWizardKeepsTheLedgerAccountsMappingInItsStagingTable()
+            ' What the data importer (002) left of the old package's ledger: one account in a category.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblUtilitySetupConnection (strName, bitEvo) VALUES ('OLD CO', 0)",
+                "INSERT INTO tblUtilityPervFinancialCategories (FinCode, FinDesc) VALUES (1, 'Current Assets')",
+                "INSERT INTO tblUtilityPervLedgerMaster (FinancialCategory, AccNumber, AccDesc, NumberSubAccs) VALUES (1, '1050000', 'Petty cash', 0)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .CoFileHandling = True, .IsAdmin = True}
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstSeen As New List(Of String)
+            Dim answer As Func(Of Form, Boolean) = Nothing
+            answer = Function(dlg)
+                         Dim wiz As frmImportPastelConvWizard = TryCast(dlg, frmImportPastelConvWizard)
+                         If wiz IsNot Nothing Then
+                             wiz.chkGLAccounts.Checked = True
+                             wiz.btnNext.PerformClick() ' to the data transferred
+                             lstSeen.Add(wiz.txtDataSourceName.Text)
+                             DialogPlay.Play(Sub() wiz.btnNext.PerformClick(), answer) ' to the ledger accounts, once all data is confirmed in
+                             Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = wiz.flxImportGLAccounts
+                             lstSeen.Add(flx.Rows.Count - 1 & " " & CStr(flx(1, 1)) & " " & CStr(flx(1, 3)))
+                             flx(1, 6) = "1050" ' its number here, which makes it an asset
+                             wiz.GetType().GetMethod("flxImportGLAccounts_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(wiz, {flx, New C1.Win.C1FlexGrid.RowColEventArgs(1, 6)})
+                             lstSeen.Add(CStr(flx(1, 6)) & " " & CStr(flx(1, 7)))
+                             DialogPlay.Play(Sub() wiz.GetType().GetMethod("flxImportGLAccounts_CellButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(wiz, {flx, New C1.Win.C1FlexGrid.RowColEventArgs(1, 8)}), answer) ' its class picked
+                             DialogPlay.Play(Sub() wiz.btnNext.PerformClick(), answer)
+                             wiz.Cancel_Button.PerformClick()
+                             Return True
+                         End If
+                         Dim picker As frmAccountClassPicker = TryCast(dlg, frmAccountClassPicker)
+                         If picker IsNot Nothing Then
+                             picker.lvwAccountClass.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Cash").Selected = True
+                             picker.OK_Button.PerformClick()
+                             Return True
+                         End If
+                         If TypeOf dlg Is frmDataCheck Then ' the panel goes on to the data check
+                             CType(dlg, frmDataCheck).OK_Button.PerformClick()
+                             Return True
+                         End If
+                         If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                         lstSeen.Add("asked") ' all the old package's data brought in?
+                         dlg.DialogResult = DialogResult.Yes
+                         Return True
+                     End Function
+            RunItem("PastelPartnerDataExtractor", answer)
+            Assert.Equal({"OLD CO", "asked", "1 1050000 Current Assets", "1050 1"}, lstSeen) ' source, its account in the grid, mapped to asset 1050
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT intGLNumber + '|' + CAST(intAccType AS varchar) + '|' + CAST(intAccClass AS varchar) + '|' + strDesc + '|' + CAST(intPPGLNumber AS varchar) + '|' + strPPDesc + '|' + strPPCategory FROM tblUtilityAccounts", cn)
+                cn.Open()
+                Assert.Equal("1050|1|1|Cash|1050000|Petty cash|Current Assets", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

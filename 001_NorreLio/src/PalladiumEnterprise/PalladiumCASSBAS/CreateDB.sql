@@ -8388,7 +8388,13 @@ GO
 
 CREATE TABLE [dbo].[tblUtilityAccounts] (
     [intGLNumber] nvarchar(50) NULL,
-    [intPPGLNumber] int NULL
+    [intAccType] int NULL,
+    [intAccClass] int NULL,
+    [strDesc] nvarchar(255) NULL,
+    [bitProject] bit NULL DEFAULT 0,
+    [intPPGLNumber] int NULL,
+    [strPPDesc] nvarchar(255) NULL,
+    [strPPCategory] nvarchar(255) NULL
 )
 GO
 
@@ -8836,7 +8842,8 @@ CREATE TABLE [dbo].[tblUtilityPervHistoryLines] (
     [LinkNum] int NULL,
     [MultiStore] nvarchar(255) NULL,
     [LinkDocumentType] int NULL,
-    [QtyLeft] decimal(19,4) NULL
+    [QtyLeft] decimal(19,4) NULL,
+    [GRNQty] decimal(19,4) NULL
 )
 GO
 
