@@ -22,8 +22,19 @@ Namespace Forms
         Private Shared Sub RunItem(ByVal strTag As String, ByVal [step] As Func(Of Form, Boolean))
             ' The WPF application frmMain's constructor makes (in a release build), whose window list the items read.
             Dim wpfApp As Type = Type.GetType("System.Windows.Application, PresentationFramework, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35", True)
-            If wpfApp.GetProperty("Current").GetValue(Nothing) Is Nothing Then Activator.CreateInstance(wpfApp)
+            Dim blnMade As Boolean = wpfApp.GetProperty("Current").GetValue(Nothing) Is Nothing
+            If blnMade Then Activator.CreateInstance(wpfApp)
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            ' The session the program's start records for its user, which an item checks first (a test run before may have left one).
+            Dim strSessionUser As String = Global.Palladium.ViewModels.HelperClasses.CommonProperties.PL_oCurrentUser.UserName
+            If strSessionUser IsNot Nothing Then
+                Using cn As New SqlConnection(mSysVariables.PL_CurrentConnectionString), cmd As New SqlCommand("INSERT INTO tblUserSession (strUserName, uidSessionID) VALUES (@SQUser, @SQSession)", cn)
+                    cmd.Parameters.AddWithValue("@SQUser", strSessionUser)
+                    cmd.Parameters.AddWithValue("@SQSession", Global.Palladium.Common.Shared.SystemVariables.UserSessionID)
+                    cn.Open()
+                    cmd.ExecuteNonQuery()
+                End Using
+            End If
             Using main As New frmMain, panel As New frmMain_Control
                 mSystemVariables.MainForm = main
                 panel.TopLevel = False
@@ -41,6 +52,7 @@ Namespace Forms
                                 End Sub, [step])
                 mSystemVariables.MainForm = Nothing
             End Using
+            If blnMade Then wpfApp.GetProperty("Current").GetSetMethod(True)?.Invoke(Nothing, {Nothing}) ' the tests after it run without one, as before
         End Sub
 
         <Fact>
