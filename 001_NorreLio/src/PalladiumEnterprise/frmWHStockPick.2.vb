@@ -196,7 +196,7 @@ Partial Public Class frmWHStockPick
         End If
     End Sub
 
-    Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click
+    Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click, mnuFileOpen.Click
         If ClearForm(False) = False Then Exit Sub
 
         Dim frmFind As New frmSalesDocPicker(frmSalesDocPicker.TypeToFind.PickTicketsPicked, dtePickerStartDate, dtePickerEndDate, False, False, False, "", False, "")

@@ -303,7 +303,8 @@ Partial Public Class frmWHStockPick
             For i As Integer = 1 To Me.flxSales.Rows.Count - 1
                 Dim strBins As String = String.Empty
                 Dim strBinPK As String = String.Empty
-                Dim listBinDT As List(Of InvDocDTBin) = listBins.Where(Function(t) t.intLineNo = flxSales(i, "RowId")).ToList
+                ' The picking bin's row is where the line was picked to, not a bin it was taken from.
+                Dim listBinDT As List(Of InvDocDTBin) = listBins.Where(Function(t) t.intLineNo = flxSales(i, "RowId") And Not t.bitPickingBin).ToList
                 If listBinDT IsNot Nothing Then
                     For Each invBin As InvDocDTBin In listBinDT
                         ' Each code is added with a leading comma, and the ends are trimmed below.

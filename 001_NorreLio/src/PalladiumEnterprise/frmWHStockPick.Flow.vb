@@ -1,12 +1,13 @@
 Imports C1.Win.C1FlexGrid
+Imports NorreLio.Palladium.Common.Settings
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmWHStockPick
     Inherits System.Windows.Forms.Form
 
-    ' The record and grid-edit handlers and FlxAfterEdit did not come with the form. They are
-    ' written from their callers (FileRecord, RefreshSerialNumbers) and from the form's WPF
-    ' sibling, the stock pick view model, which edits the same picked quantity.
+    ' The record, adjust and grid-edit handlers and FlxAfterEdit did not come with the form. They
+    ' are written from their callers (FileRecord, ProcessDocument's adjustment, RefreshSerialNumbers)
+    ' and from the form's WPF sibling, the stock pick view model, which does the same jobs.
 
     Private Sub mnuFileRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRecord.Click, mnuFileRecord.Click
         ' A second click while a record is running is ignored.
@@ -17,6 +18,31 @@ Partial Public Class frmWHStockPick
         Finally
             blnRecordInProgress = False
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reopens a recorded pick for changes: a pick dated before the earliest allowed date is closed.
+    ''' The next record reverses the earlier pick first (blnAdjusting) and then records it again.
+    ''' </summary>
+    Private Sub mnuEditAdjust_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdjust.Click, mnuEditAdjust.Click
+        If blnPosted = False Then Exit Sub
+        If dtpDocDate.Value < mSysVariables.dteEarliestAllowed Then
+            MessageBox.Show("Closed transaction.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        dtpDocDate.MinDate = mSysVariables.dteEarliestAllowed
+        dtpDocDate.MaxDate = mSysVariables.dteMaximumAllowed
+        dtpDocDate.Enabled = True
+        flxSales.AllowEditing = True
+        btnAdjust.Enabled = False
+        btnRecord.Enabled = True
+        mnuFileRemove.Enabled = False
+        mnuNavPrevious.Enabled = False
+        mnuNavNext.Enabled = False
+        mnuNavPreviousNumber.Enabled = False
+        mnuNavNextNumber.Enabled = False
+        blnAdjusting = True
+        blnPosted = False
     End Sub
 
     Private Sub flxSales_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flxSales.AfterEdit

@@ -29,19 +29,25 @@ Namespace Forms
                 cn.Open()
                 Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
                 Assert.Equal("1|1|4.0000", value("SELECT CAST(CAST(t.bitPicked AS int) AS varchar) + '|' + CAST(CAST(t.bitStockTransferred AS int) AS varchar) + '|' + CAST(d.decQtyPicked AS varchar) FROM tblPickTickets t JOIN tblPickTicketsDT d ON d.strPkTkDocID = t.strPkTkDocID"))
-                Dim rows = Function(strSql As String)
-                               Dim lst As New List(Of String)
-                               Using dr = New SqlCommand(strSql, cn).ExecuteReader()
-                                   While dr.Read()
-                                       lst.Add(dr.GetString(0))
-                                   End While
-                               End Using
-                               Return String.Join("|", lst)
-                           End Function
                 ' 4 leave the item's shelf bin for the picking bay; the location's stock stays.
-                Assert.Equal("PICK 1 4.0000|WIDGET 0 4.0000", rows("SELECT b.strBinCode + ' ' + CAST(CAST(ISNULL(d.bitPickingBin, 0) AS int) AS varchar) + ' ' + CAST(d.decQty AS varchar) FROM tblPickTicketsDTBin d JOIN tblInvLocBin b ON b.lngId = d.lngBinId ORDER BY b.strBinCode"))
-                Assert.Equal("PICK 4.0000|WIDGET 6.0000", rows("SELECT b.strBinCode + ' ' + CAST(e.decOnHand AS varchar) FROM tblInvExtBin e JOIN tblInvLocBin b ON b.lngId = e.lngBinId WHERE e.strPartNumber = 'WIDGET' ORDER BY b.strBinCode"))
+                Assert.Equal("PICK 1 4.0000|WIDGET 0 4.0000", Rows(cn, "SELECT b.strBinCode + ' ' + CAST(CAST(ISNULL(d.bitPickingBin, 0) AS int) AS varchar) + ' ' + CAST(d.decQty AS varchar) FROM tblPickTicketsDTBin d JOIN tblInvLocBin b ON b.lngId = d.lngBinId ORDER BY b.strBinCode"))
+                Assert.Equal("PICK 4.0000|WIDGET 6.0000", Rows(cn, "SELECT b.strBinCode + ' ' + CAST(e.decOnHand AS varchar) FROM tblInvExtBin e JOIN tblInvLocBin b ON b.lngId = e.lngBinId WHERE e.strPartNumber = 'WIDGET' ORDER BY b.strBinCode"))
                 Assert.Equal("10.0000|100.0000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub RecordedPickIsAdjusted()
+            Dim strCompany As String = MakeCompany()
+            Assert.Equal({"SO-000000001|WIDGET|5.0000|WIDGET", "recorded"}, Pick(strCompany))
+            Assert.Equal({"SO-000000001|WIDGET|5.0000|WIDGET", "recorded"}, Pick(strCompany, "5", True))
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Assert.Equal("5.0000", CStr(New SqlCommand("SELECT CAST(decQtyPicked AS varchar) FROM tblPickTicketsDT", cn).ExecuteScalar()))
+                ' The earlier 4 went back to the shelf before the 5 were picked.
+                Assert.Equal("PICK 1 5.0000|WIDGET 0 5.0000", Rows(cn, "SELECT b.strBinCode + ' ' + CAST(CAST(ISNULL(d.bitPickingBin, 0) AS int) AS varchar) + ' ' + CAST(d.decQty AS varchar) FROM tblPickTicketsDTBin d JOIN tblInvLocBin b ON b.lngId = d.lngBinId ORDER BY b.strBinCode"))
+                Assert.Equal("PICK 5.0000|WIDGET 5.0000", Rows(cn, "SELECT b.strBinCode + ' ' + CAST(e.decOnHand AS varchar) FROM tblInvExtBin e JOIN tblInvLocBin b ON b.lngId = e.lngBinId WHERE e.strPartNumber = 'WIDGET' ORDER BY b.strBinCode"))
+                Assert.Equal("10.0000", CStr(New SqlCommand("SELECT CAST(decOnHand AS varchar) FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'", cn).ExecuteScalar()))
             End Using
         End Sub
 
@@ -92,8 +98,8 @@ Namespace Forms
             Return strCompany
         End Function
 
-        ''' <summary>Opens Stock Pick from the Warehouse panel, converts the ticket, picks 4 and records; gives the ticket's line as loaded, the errors shown and whether it was recorded.</summary>
-        Private Function Pick(ByVal strCompany As String) As List(Of String)
+        ''' <summary>Opens Stock Pick from the Warehouse panel, converts the ticket (or opens the recorded pick and adjusts it), picks strQty and records; gives the ticket's line as loaded, the errors shown and whether it was recorded.</summary>
+        Private Function Pick(ByVal strCompany As String, Optional ByVal strQty As String = "4", Optional ByVal blnAdjust As Boolean = False) As List(Of String)
             Dim lstShown As New List(Of String)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -102,11 +108,16 @@ Namespace Forms
                                         OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Stock Pick").Tag))
                                     End Using
                                     Using frm As frmWHStockPick = Application.OpenForms.OfType(Of frmWHStockPick)().Single()
-                                        frm.btnConvert.PerformClick()
+                                        If blnAdjust Then
+                                            frm.btnOpen.PerformClick()
+                                            frm.btnAdjust.PerformClick()
+                                        Else
+                                            frm.btnConvert.PerformClick()
+                                        End If
                                         lstShown.Add(String.Join("|", frm.txtSONumber.Text, frm.flxSales(1, 1), frm.flxSales(1, 4), frm.flxSales(1, 7)))
                                         ' 4 of the 5 are picked.
                                         If frm.flxSales.StartEditing(1, 6) Then
-                                            frm.flxSales.Editor.Text = "4"
+                                            frm.flxSales.Editor.Text = strQty
                                             frm.flxSales.FinishEditing(False)
                                         End If
                                         frm.btnRecord.PerformClick()
@@ -129,6 +140,16 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
             Return lstShown
+        End Function
+
+        Private Shared Function Rows(ByVal cn As SqlConnection, ByVal strSql As String) As String
+            Dim lst As New List(Of String)
+            Using dr = New SqlCommand(strSql, cn).ExecuteReader()
+                While dr.Read()
+                    lst.Add(dr.GetString(0))
+                End While
+            End Using
+            Return String.Join("|", lst)
         End Function
 
         Private Shared Sub Invoke(ByVal frm As Object, ByVal name As String, ByVal ParamArray args As Object())
