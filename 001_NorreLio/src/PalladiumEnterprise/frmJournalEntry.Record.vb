@@ -181,7 +181,8 @@ Partial Public Class frmJournalEntry
     ''' <summary>
     ''' Records the entry in one transaction under the next journal number (tblLastIDs.lngJENumber):
     ''' each GL line's account takes its debit or credit (a vendor's or customer's line the payables
-    ''' or receivables account, and stands as its open item), its contra account (column 13) the other
+    ''' or receivables account; it settles the documents it is applied to and the rest stands as its
+    ''' open item), its contra account (column 13) the other
     ''' side (the amount before tax when the line has a tax code, the tax on the tax code's linked
     ''' account), in one journal through clGLEntry.uCommit, which refuses an entry whose debits and
     ''' credits differ; the document is kept in tblJournalEntryDoc/DT as LoadDocument reads it.
@@ -230,9 +231,6 @@ Partial Public Class frmJournalEntry
             For i As Integer = 1 To flxEntries.Rows.Count - 1
                 If String.IsNullOrWhiteSpace(CStr(flxEntries(i, 2))) Then Continue For
                 Dim strModule As String = CStr(flxEntries(i, 1))
-                If Not strModule.Contains("GL") AndAlso flxEntries.Rows(i).UserData IsNot Nothing AndAlso CType(flxEntries.Rows(i).UserData, clJEApplied).Count > 0 Then
-                    Throw New InvalidUserOperationException("Line " & i & ": applying a journal line to documents is not available; record it unapplied.")
-                End If
                 Dim decDebit As Decimal = CDec(flxEntries(i, 8))
                 Dim decCredit As Decimal = CDec(flxEntries(i, 9))
                 If decDebit = 0 AndAlso decCredit = 0 Then Continue For
@@ -246,9 +244,12 @@ Partial Public Class frmJournalEntry
                     gl.AddEntry(GetAccountNumber(strAcct), Math.Round(decAmount * decRate, 2), blnCredit, strComment, GetDepartmentNumber(strAcct), If(blnForeign, decAmount, 0D), "", False, "", 0, False, blnVerified, strFormula)
                 Else
                     ' A vendor's or customer's line posts to the payables or receivables control
-                    ' account and stands as the account's open item under this entry's number.
+                    ' account; what it applies to documents (column 6) settles them, and what is
+                    ' left stands as the account's open item under this entry's number.
                     gl.AddEntry(If(strModule = "AP", la.AP, la.AR), Math.Round(decAmount * decRate, 2), blnCredit, strComment, 0, If(blnForeign, decAmount, 0D), "", False, "", 0, False, blnVerified, strFormula)
-                    SaveOpenItem(tr, strModule = "AP", strAcct, strDocNumber, If(blnCredit = (strModule = "AP"), 1D, -1D) * decAmount, decRate, blnForeign)
+                    Dim decOpen As Decimal = If(blnCredit = (strModule = "AP"), 1D, -1D) * decAmount
+                    If TypeOf flxEntries.Rows(i).UserData Is clJEApplied Then decOpen -= SaveApplied(tr, strModule = "AP", strAcct, strDocNumber, intLine + 1, CType(flxEntries.Rows(i).UserData, clJEApplied), decRate, blnForeign)
+                    If decOpen <> 0 Then SaveOpenItem(tr, strModule = "AP", strAcct, strDocNumber, decOpen, decRate, blnForeign)
                 End If
                 Dim strContra As String = CStr(flxEntries(i, 13))
                 Dim blnTaxed As Boolean = Not String.IsNullOrEmpty(CStr(flxEntries(i, 14))) AndAlso TypeOf flxEntries(i, 18) Is clTaxLine
@@ -364,6 +365,69 @@ Partial Public Class frmJournalEntry
         cmd.Parameters.AddWithValue("@SQName", strName)
         cmd.ExecuteNonQuery()
     End Sub
+
+    ''' <summary>
+    ''' Applies a vendor's or customer's line to the open documents picked for it (frmJournalEntryApply,
+    ''' by the document id its list shows): each document moves by what is applied to it (a debit
+    ''' lowers what is owed to a vendor and raises what a customer owes; a credit the other way) as a
+    ''' movement of this entry (tblVendTransDT/tblCustTransDT), is settled once nothing is left on
+    ''' it, and the account's balance moves with it; the application is kept in
+    ''' tblJournalEntryDocDTApplied as LoadDocument reads it. Returns the total applied, signed as
+    ''' the open item's amount.
+    ''' </summary>
+    Private Function SaveApplied(ByVal tr As SqlTransaction, ByVal blnVendor As Boolean, ByVal strName As String, ByVal strDocNumber As String, ByVal intLineNo As Integer, ByVal applied As clJEApplied, ByVal decRate As Decimal, ByVal blnForeign As Boolean) As Decimal
+        Dim strP As String = If(blnVendor, "Vend", "Cust")
+        Dim strDocID As String = If(blnVendor, "CASE WHEN ISNULL(strJEDocID,'') = '' THEN CASE WHEN ISNULL(strInvPDocID,'') = '' THEN CAST(lngVendTrID AS nvarchar(50)) ELSE strInvPDocID END ELSE strJEDocID END",
+                                    "CASE WHEN ISNULL(strJEDocID, '') = '' THEN CASE WHEN ISNULL(strInvDocID, '') = '' THEN CASE WHEN ISNULL(strSoNumber, '') = '' THEN CAST(lngCustTrID AS NVARCHAR(50)) ELSE strSoNumber END ELSE strInvDocID END ELSE strJEDocID END")
+        Dim decTotal As Decimal = 0
+        For Each a As clJEApply In applied
+            Dim decMove As Decimal = If(blnVendor, a.Credit - a.Debit, a.Debit - a.Credit)
+            If decMove = 0 Then Continue For
+            Dim decHome As Decimal = Math.Round(decMove * decRate, 2)
+            Dim cmdFind As New SqlCommand("SELECT lng" & strP & "TrID FROM tbl" & strP & "Trans WHERE str" & strP & "Name = @SQName AND ISNULL(bitSettled, 0) = 0 AND " & strDocID & " = @SQDoc", cn, tr)
+            cmdFind.Parameters.AddWithValue("@SQName", strName)
+            cmdFind.Parameters.AddWithValue("@SQDoc", a.Document)
+            Dim objID As Object = cmdFind.ExecuteScalar()
+            If objID Is Nothing OrElse IsDBNull(objID) Then Throw New InvalidUserOperationException("The document " & a.Document & " of " & strName & " is no longer open.")
+            Dim cmd As New SqlCommand("INSERT INTO tbl" & strP & "TransDT (lng" & strP & "TrID, decAmount, decAmountF, dteJournalDate, intTransType, bitReversed, bitIsForeign) VALUES (@SQID, @SQAmount, @SQAmountF, @SQDate, 0, 0, @SQForeign)", cn, tr)
+            cmd.Parameters.AddWithValue("@SQID", CLng(objID))
+            cmd.Parameters.AddWithValue("@SQAmount", decHome)
+            cmd.Parameters.AddWithValue("@SQAmountF", If(blnForeign, decMove, 0D))
+            cmd.Parameters.AddWithValue("@SQDate", dtpDate.Value.Date)
+            cmd.Parameters.AddWithValue("@SQForeign", blnForeign)
+            cmd.ExecuteNonQuery()
+            cmd = New SqlCommand("SELECT ISNULL(SUM(decAmount), 0) FROM tbl" & strP & "TransDT WHERE lng" & strP & "TrID = @SQID AND ISNULL(bitReversed, 0) = 0", cn, tr)
+            cmd.Parameters.AddWithValue("@SQID", CLng(objID))
+            If CDec(cmd.ExecuteScalar()) = 0 Then
+                cmd = New SqlCommand("UPDATE tbl" & strP & "Trans SET bitSettled = 1 WHERE lng" & strP & "TrID = @SQID", cn, tr)
+                cmd.Parameters.AddWithValue("@SQID", CLng(objID))
+                cmd.ExecuteNonQuery()
+            End If
+            cmd = New SqlCommand("UPDATE tbl" & If(blnVendor, "Vendors", "Customers") & " SET decBalDue = ISNULL(decBalDue, 0) + @SQAmount WHERE str" & strP & "Name = @SQName", cn, tr)
+            cmd.Parameters.AddWithValue("@SQAmount", decHome)
+            cmd.Parameters.AddWithValue("@SQName", strName)
+            cmd.ExecuteNonQuery()
+            cmd = New SqlCommand("INSERT INTO tblJournalEntryDocDTApplied (strCuVeID, strCuVeDesc, dteJournalDate, strSource, strReference, decDebits, decCredits, strCurrency, decExchange, bitIsForeign, decDebitsF, decCreditsF, strJEDocID, intLineNo) " &
+                                 "VALUES (@SQID, @SQDesc, @SQDate, @SQSource, @SQRef, @SQDebit, @SQCredit, @SQCurrency, @SQRate, @SQForeign, @SQDebitF, @SQCreditF, @SQDocID, @SQLine)", cn, tr)
+            cmd.Parameters.AddWithValue("@SQID", If(a.CuVeNumber, strName))
+            cmd.Parameters.AddWithValue("@SQDesc", If(a.CuVeName, ""))
+            cmd.Parameters.AddWithValue("@SQDate", a.DocDate)
+            cmd.Parameters.AddWithValue("@SQSource", a.Document)
+            cmd.Parameters.AddWithValue("@SQRef", If(a.Reference, ""))
+            cmd.Parameters.AddWithValue("@SQDebit", Math.Round(a.Debit * decRate, 2))
+            cmd.Parameters.AddWithValue("@SQCredit", Math.Round(a.Credit * decRate, 2))
+            cmd.Parameters.AddWithValue("@SQCurrency", If(blnForeign, cboCurrencyCodes.Text, PL_HomeCurrencyCode))
+            cmd.Parameters.AddWithValue("@SQRate", decRate)
+            cmd.Parameters.AddWithValue("@SQForeign", blnForeign)
+            cmd.Parameters.AddWithValue("@SQDebitF", If(blnForeign, a.Debit, 0D))
+            cmd.Parameters.AddWithValue("@SQCreditF", If(blnForeign, a.Credit, 0D))
+            cmd.Parameters.AddWithValue("@SQDocID", strDocNumber)
+            cmd.Parameters.AddWithValue("@SQLine", intLineNo)
+            cmd.ExecuteNonQuery()
+            decTotal += decMove
+        Next
+        Return decTotal
+    End Function
 
     ''' <summary>
     ''' Keeps an entry that waits for approval under its approval number (the next one free for a
