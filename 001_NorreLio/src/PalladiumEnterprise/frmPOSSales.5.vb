@@ -49,7 +49,7 @@ Partial Public Class frmPOSSales
 
             Try
                 Dim clUsers As New clUsers
-                For Each user As Palladium.Entities.cUser In clUsers
+                For Each user As cUser In clUsers
                     ' Only POSDrawers users who are not locked out are offered as approvers.
                     If user.POSDrawers AndAlso Not user.IsLockedOut Then frmNewfrmAuthorization.lvwUsers.Items.Add(user.UserName, 0)
                 Next
@@ -177,7 +177,7 @@ Partial Public Class frmPOSSales
 
             Try
                 Dim clUsers As New clUsers
-                For Each user As Palladium.Entities.cUser In clUsers
+                For Each user As cUser In clUsers
                     If user.POSDrawers AndAlso Not user.IsLockedOut Then frmNewfrmAuthorization.lvwUsers.Items.Add(user.UserName, 0)
                 Next
 
@@ -306,7 +306,7 @@ Partial Public Class frmPOSSales
 
             Try
                 Dim clUsers As New clUsers
-                For Each user As Palladium.Entities.cUser In clUsers
+                For Each user As cUser In clUsers
                     If user.POSDrawers AndAlso Not user.IsLockedOut Then frmNewfrmAuthorization.lvwUsers.Items.Add(user.UserName, 0)
                 Next
 
