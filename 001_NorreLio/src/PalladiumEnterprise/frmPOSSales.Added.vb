@@ -286,7 +286,7 @@ Partial Public Class frmPOSSales
         If Len(strCustomer) = 0 Then Exit Sub
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
-            Dim cmd As New SqlCommand("SELECT strPricelist, strVATNumber, strTerms, bitUseCreditLimit, decCreditLimit, bitCreditHold, strCellNumber FROM tblCustomers WHERE strCustName = @SQCustomer", cn)
+            Dim cmd As New SqlCommand("SELECT strPricelist, strVAT, strTerm, bitCreditCtrl, decCreditLimit, bitCreditHold, strCellPhone FROM tblCustomers WHERE strCustName = @SQCustomer", cn)
             cmd.Parameters.AddWithValue("@SQCustomer", strCustomer)
             Using rdr As SqlDataReader = cmd.ExecuteReader
                 If rdr.Read Then
