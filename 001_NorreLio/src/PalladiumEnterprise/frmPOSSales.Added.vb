@@ -362,5 +362,99 @@ Partial Public Class frmPOSSales
         End Try
     End Sub
 
+    ''' <summary>The grid's current cell, where the input box's text goes.</summary>
+    Private Sub flxSales_RowColChange(sender As Object, e As EventArgs) Handles flxSales.RowColChange
+        intCurRow = flxSales.Row
+        intCurCol = flxSales.Col
+    End Sub
+
+    ''' <summary>
+    ''' F12 records the sale as the POS dashboard records it (POSDashboardService): an invoice (a
+    ''' credit note when the total is negative) is paid through the split payments on the drawer's
+    ''' tenders, then posted (customer, ledger, stock out of the line's location at its average cost),
+    ''' paid at once into the tenders' accounts and taken into the drawer session; an order or quote
+    ''' is kept. The till then clears for the next sale and shows the change.
+    ''' </summary>
+    Private Sub cmdRecord_Click(sender As Object, e As EventArgs) Handles cmdRecord.Click
+        ValidateGridAddNewIfNeeded()
+        If Not SaleInProgress() Then
+            txtInput.Focus()
+            Exit Sub
+        End If
+        Try
+            Dim oSale As New Global.Palladium.Entities.SalesHelperEntity With {
+                .DocumentNumber = tslDocNumber.Text, .CustName = strCustomer, .UserName = PL_oCurrentUser.UserName, .SystemDate = Now,
+                .JournalDate = mSysVariables.dteSessionDate, .Required = mSysVariables.dteSessionDate, .SubTotal = decSubTotal, .VAT = decVATTotal,
+                .Total = decGrandTotal, .SoldTo = strCustomerInfo, .Reference = txtPOSReference.Text, .CNReason = cboCNReason.Text, .Term = strCustTerm,
+                .SelectedSalesPerson = cboSalesPerson.Text, .PL_HomeCurrencyCode = PL_HomeCurrencyCode, .CustomerCurrencyCode = PL_HomeCurrencyCode,
+                .PL_POSDrawerName = PL_POSDrawerName, .PL_POSDrawerSessionID = PL_POSDrawerSessionID, .TaxNotSetup = oTaxCodes.TaxNotSetup,
+                .SalesEntities = New ObjectModel.ObservableCollection(Of Global.Palladium.Entities.SalesEntity)}
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            For intRow As Integer = 1 To flxSales.Rows.Count - 1
+                If Len(CStr(flxSales(intRow, flx_ColumnID.Part))) = 0 Then Continue For
+                Dim objTax As NorreLio.Palladium.Common.Tax.clTaxLine = TryCast(flxSales(intRow, flx_ColumnID.TaxObject), NorreLio.Palladium.Common.Tax.clTaxLine)
+                Dim oLine As New Global.Palladium.Entities.SalesEntity With {
+                    .LineNumber = oSale.SalesEntities.Count + 1, .Number = CStr(flxSales(intRow, 1)), .Location = CStr(flxSales(intRow, 2)), .Description = CStr(flxSales(intRow, 3)),
+                    .Qty = CDec(Val(flxSales(intRow, 4))), .StockQty = CDec(Val(flxSales(intRow, 22))), .Unit = CStr(flxSales(intRow, 5)), .Price = CDec(Val(flxSales(intRow, 6))),
+                    .DiscountPercentage = CDec(Val(flxSales(intRow, 7))), .Discount = CDec(Val(flxSales(intRow, 26))), .TaxCode = CStr(flxSales(intRow, 8)), .Type = CInt(Val(flxSales(intRow, 12))), .TaxObject = objTax}
+                If objTax IsNot Nothing AndAlso Not oTaxCodes.TaxNotSetup Then
+                    oLine.Tax = objTax.ReturnTotalTax
+                    oLine.Amount = objTax.ReturnSubTotal + oLine.Tax
+                Else
+                    oLine.Amount = CDec(Val(flxSales(intRow, flx_ColumnID.MisCharge)))
+                End If
+                Dim cmdCost As New SqlCommand("SELECT CASE WHEN ISNULL(E.decOnHand, 0) > 0 THEN E.decValue / E.decOnHand ELSE ISNULL(I.decLastPPUnit, 0) END FROM tblInv I LEFT JOIN tblInvExt E ON E.strPartNumber = I.strPartNumber AND E.strLocName = @SQLoc WHERE I.strPartNumber = @SQPart", cn)
+                cmdCost.Parameters.AddWithValue("@SQLoc", oLine.Location)
+                cmdCost.Parameters.AddWithValue("@SQPart", oLine.Number)
+                oLine.Cost = CDec(If(cmdCost.ExecuteScalar, 0D))
+                oSale.SalesEntities.Add(oLine)
+            Next
+            cn.Close()
+
+            Dim oService As New Global.Palladium.BusinessService.PointOfSale.POSDashboardService
+            Dim decChange As Decimal = 0
+            If chkOrder.Checked Then
+                oService.RecordOrder(oSale, False)
+            ElseIf chkQuote.Checked Then
+                oService.RecordQuote(oSale, False)
+            Else
+                oSale.TransactionType = CByte(If(decGrandTotal < 0, Global.Palladium.Common.Enums.ARSalesType.CreditNote, Global.Palladium.Common.Enums.ARSalesType.Invoice))
+                Dim formSplitPayment As New frmSplitPayments(PL_POSTouchscreen)
+                formSplitPayment.LoadTheForm(decGrandTotalDC, True, decGrandTotal < 0, tslDocNumber.Text, PL_HomeCurrencyCode, False, False, PL_POSDrawerName, Not PL_POSAllowAcctSales, False, "", True)
+                If formSplitPayment.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                    txtInput.Focus()
+                    Exit Sub
+                End If
+                oSale.SplitPaymentTenderTypeEntities = New ObjectModel.ObservableCollection(Of Global.Palladium.Entities.TenderTypesEntity)
+                For Each oTender As ctrlTenderType In formSplitPayment.pnlTenderTypes.Controls.OfType(Of ctrlTenderType)()
+                    If oTender.MethodAmount = 0 Then Continue For
+                    oSale.SplitPaymentTenderTypeEntities.Add(New Global.Palladium.Entities.TenderTypesEntity With {.Name = oTender.MethodName, .MethodAmount = oTender.MethodAmount, .GLNumber = oTender.MethodAccount, .IsAccount = oTender.OnAccount})
+                    If Len(oSale.SelectedPayment) = 0 Then oSale.SelectedPayment = oTender.MethodName
+                Next
+                decChange = formSplitPayment.ChangeAmount
+                decTotalTendered = oSale.SplitPaymentTenderTypeEntities.Sum(Function(t) t.MethodAmount)
+                oSale.SplitPaymentChangeAmount = decChange
+                oService.ProcessInvoice(oSale, False, False)
+                tslDocNumber.Text = oSale.DocumentNumber
+                If PL_POSAutoPrint Then Print()
+                SendSMSIfNecessary()
+            End If
+
+            GetNextDocNumber(1)
+            ClearForm(True)
+            lblChange.Text = Format(decChange, "#,##0.00")
+            lblChange.Visible = decChange <> 0
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+            txtInput.Focus()
+        End Try
+    End Sub
+
+
 End Class
 End Namespace

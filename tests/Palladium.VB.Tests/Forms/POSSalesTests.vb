@@ -1,7 +1,9 @@
 ' 001's point of sale (frmPOSSales): the Point of Sale panel's Sales item opens the till on the
 ' drawer assigned to the user, against the sample company (CreateDB + InstallCompany) on the SQL
 ' Server stand-in; the drawer is assigned as the Cash Drawer form records it (a closed session of
-' the day for Administrator), and the cash customer is the sample company's.
+' the day for Administrator, its tender Cash), the cash customer is the sample company's, and the
+' widget is stocked in MAIN with the revenue, stock and cost-of-sales accounts an item's posting
+' reads (the sample items carry none).
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -19,20 +21,8 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        <Fact>
-        Public Sub SalesItemOpensTheTillOnTheAssignedDrawer()
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblPOSDr (strDrawerName, intDept, intAccReceipt, decPettyCash) VALUES ('TILL1', 0, 1000, 100)",
-                "INSERT INTO tblPOSDrs (strDrawerName, intStatus, strAssignedUser, dteSessionDate, uidSessionID, decOpenVal, decCurrentVal) VALUES ('TILL1', 0, 'Administrator', '2026-06-15', NEWID(), 100, 100)",
-                "UPDATE tblPOSOpts SET strCustName = 'Cash Customer'")
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .Name = "Administrator", .IsAdmin = True, .POSDrawers = True}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
-
-            Dim strNumber As String = Nothing
+        ''' <summary>Opens the till on TILL1 as the panel's Sales item does, answering the open-drawer dialog and the split payments with decCash in cash; act runs on the open till.</summary>
+        Private Sub PlayTill(ByVal act As Action(Of frmPOSSales), ByVal decCash As Decimal)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -40,22 +30,78 @@ Namespace Forms
                                         OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
                                     End Using
                                     Using frm As frmPOSSales = Application.OpenForms.OfType(Of frmPOSSales)().Single()
-                                        strNumber = frm.tslDocNumber.Text
+                                        act(frm)
                                     End Using
                                 End Sub,
                                 Function(dlg)
                                     If TypeOf dlg Is frmPOSOpenDrawer Then
                                         dlg.DialogResult = DialogResult.OK
-                                        Return True
+                                    ElseIf TypeOf dlg Is frmSplitPayments Then
+                                        Dim frmSplit As frmSplitPayments = CType(dlg, frmSplitPayments)
+                                        frmSplit.pnlTenderTypes.Controls.OfType(Of ctrlTenderType)().Single(Function(t) t.MethodName = "Cash").MethodAmount = decCash
+                                        frmSplit.OK_Button.PerformClick()
+                                    Else
+                                        Return False
                                     End If
-                                    Return False
+                                    Return True
                                 End Function)
                 mSystemVariables.MainForm = Nothing
             End Using
+        End Sub
+
+        Private Function CreateCompanyWithTill() As String
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblPOSDr (strDrawerName, intDept, intAccReceipt, decPettyCash) VALUES ('TILL1', 0, 1000, 100)",
+                "INSERT INTO tblPOSDrTenderTypes (strDrawerName, strTenderTypeName, bitUsed) VALUES ('TILL1', 'Cash', 1)",
+                "INSERT INTO tblPOSDrs (strDrawerName, intStatus, strAssignedUser, dteSessionDate, uidSessionID, decOpenVal, decCurrentVal) VALUES ('TILL1', 0, 'Administrator', '2026-06-15', NEWID(), 100, 100)",
+                "UPDATE tblPOSOpts SET strCustName = 'Cash Customer', bitAutoPrint = 0",
+                "UPDATE tblInv SET intGLRevenue = '4000', intGLAsset = '1200', intGLExpCOGS = '5000' WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 10, 0, 10, 0, 100, 0, 1)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .Name = "Administrator", .IsAdmin = True, .POSDrawers = True, .DefaultInvLocation = "MAIN"}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Return strCompany
+        End Function
+
+        <Fact>
+        Public Sub SalesItemOpensTheTillOnTheAssignedDrawer()
+            Dim strCompany As String = CreateCompanyWithTill()
+            Dim strNumber As String = Nothing
+            PlayTill(Sub(frm) strNumber = frm.tslDocNumber.Text, 0D)
             Assert.Equal("IN-000000001", strNumber)
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 Assert.Equal(1, CInt(New SqlCommand("SELECT intStatus FROM tblPOSDrs WHERE strDrawerName = 'TILL1'", cn).ExecuteScalar()))
+            End Using
+        End Sub
+
+        ''' <summary>A widget scanned and paid with 50 in cash: the invoice is posted, the widget leaves the store and the drawer takes the sale.</summary>
+        <Fact>
+        Public Sub CashSaleIsRecorded()
+            Dim strCompany As String = CreateCompanyWithTill()
+            Dim strTotal As String = Nothing, strChange As String = Nothing, strNext As String = Nothing
+            PlayTill(Sub(frm)
+                         frm.txtInput.Text = "WIDGET"
+                         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtInput, {New KeyPressEventArgs(ControlChars.Cr)})
+                         strTotal = frm.lblTotal.Text
+                         frm.cmdRecord.PerformClick()
+                         strChange = frm.lblChange.Text
+                         strNext = frm.tslDocNumber.Text
+                     End Sub, 50D)
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim decTotal As Decimal = CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001' AND strCustName = 'Cash Customer'", cn).ExecuteScalar())
+                Assert.Equal(CDec(strTotal), decTotal)
+                Assert.Equal(50D - decTotal, CDec(strChange))
+                Assert.Equal("IN-000000002", strNext)
+                Assert.Equal(9D, CDec(New SqlCommand("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'", cn).ExecuteScalar()))
+                Assert.Equal(decTotal, CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDocSplitPmt WHERE strInvDocID = 'IN-000000001' AND strPaymentTypeName = 'Cash'", cn).ExecuteScalar()))
+                Assert.Equal(1, CInt(New SqlCommand("SELECT COUNT(*) FROM tblPOSDrsDT WHERE strInvDocID = 'IN-000000001'", cn).ExecuteScalar()))
+                Assert.Equal(100D + decTotal, CDec(New SqlCommand("SELECT decCurrentVal FROM tblPOSDrs WHERE strDrawerName = 'TILL1'", cn).ExecuteScalar()))
             End Using
         End Sub
 
