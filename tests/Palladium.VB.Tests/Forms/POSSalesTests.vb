@@ -67,18 +67,6 @@ Namespace Forms
             Return strCompany
         End Function
 
-        <Fact>
-        Public Sub SalesItemOpensTheTillOnTheAssignedDrawer()
-            Dim strCompany As String = CreateCompanyWithTill()
-            Dim strNumber As String = Nothing
-            PlayTill(Sub(frm) strNumber = frm.tslDocNumber.Text, 0D)
-            Assert.Equal("IN-000000001", strNumber)
-            Using cn As New SqlConnection(strCompany)
-                cn.Open()
-                Assert.Equal(1, CInt(New SqlCommand("SELECT intStatus FROM tblPOSDrs WHERE strDrawerName = 'TILL1'", cn).ExecuteScalar()))
-            End Using
-        End Sub
-
         ''' <summary>A widget scanned and paid with 50 in cash: the invoice is posted, the widget leaves the store and the drawer takes the sale.</summary>
         <Fact>
         Public Sub CashSaleIsRecorded()
@@ -101,6 +89,10 @@ Namespace Forms
                 Assert.Equal(9D, CDec(New SqlCommand("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'", cn).ExecuteScalar()))
                 Assert.Equal(decTotal, CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDocSplitPmt WHERE strInvDocID = 'IN-000000001' AND strPaymentTypeName = 'Cash'", cn).ExecuteScalar()))
                 Assert.Equal(1, CInt(New SqlCommand("SELECT COUNT(*) FROM tblPOSDrsDT WHERE strInvDocID = 'IN-000000001'", cn).ExecuteScalar()))
+                ' The closed drawer was opened for selling on this terminal and takes the sale.
+                Dim cmdDrawer As New SqlCommand("SELECT intStatus FROM tblPOSDrs WHERE strDrawerName = 'TILL1' AND strTerminal = @SQTerminal", cn)
+                cmdDrawer.Parameters.AddWithValue("@SQTerminal", Environment.MachineName)
+                Assert.Equal(1, CInt(cmdDrawer.ExecuteScalar()))
                 Assert.Equal(100D + decTotal, CDec(New SqlCommand("SELECT decCurrentVal FROM tblPOSDrs WHERE strDrawerName = 'TILL1'", cn).ExecuteScalar()))
             End Using
         End Sub
