@@ -267,6 +267,7 @@ Partial Public Class frmInvItem
 
         ' Only close when neither bar code box has the focus
         If (Not txtBarCode.Focused And Not txtBarCode2.Focused) Then
+            If Not SaveItem() Then Exit Sub
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If

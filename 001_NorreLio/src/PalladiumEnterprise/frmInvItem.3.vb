@@ -416,7 +416,7 @@ Partial Public Class frmInvItem
     Private Sub cmdCategory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCategory.Click
         'Display the Category Form then resync the Cats. Then if there was a Category leave it, else it will go back to default.
 
-        Dim frmInvCat As New frmInvCats
+        Dim frmInvCat As New frmInvCat
         Dim strStartCat As String = ""
         Dim strStartSubCat As String = ""
         Dim strStartGroup As String = ""

@@ -508,7 +508,7 @@ Partial Public Class frmInvItem
     End Sub
 
     Private Sub cmdAddSegmentCodes_Click(sender As System.Object, e As System.EventArgs) Handles cmdAddSegmentCodes.Click
-        Dim addSegCode As frmInvNumConventions
+        Dim addSegCode As frmInvNumConvention
 
         Try
             ' Users without the InvNumConv right cannot open the conventions form. After the form
@@ -516,7 +516,7 @@ Partial Public Class frmInvItem
             If PL_oCurrentUser.InvNumConv = False Then
                 Exit Sub
             End If
-            addSegCode = New frmInvNumConventions
+            addSegCode = New frmInvNumConvention
             addSegCode.ShowDialog()
             Me.RefreshItemNumConv()
         Catch ex As Exception

@@ -69,6 +69,7 @@ Partial Public Class frmInvItem
         ' Starts the navigator with an empty image list so no images carry over.
         imgNavigator.MultipleImageValue.Clear()
         AddHandler imgNavigator.eventDisplayLogo, AddressOf eventDisplayLogohandler
+        PrepareCard()
     End Sub
 
     Private Sub eventDisplayLogohandler()

@@ -100,6 +100,7 @@ namespace System.Windows.Controls
 
     public class Image : global::System.Windows.FrameworkElement
     {
+        public global::System.Windows.Media.ImageSource Source { get; set; }
     }
 
     public class InkCanvas : global::System.Windows.FrameworkElement
@@ -168,6 +169,7 @@ namespace System.Windows.Controls
 
     public class TextBlock : global::System.Windows.FrameworkElement
     {
+        public string Text { get; set; }
     }
 
     public class TextBox : global::System.Windows.Controls.Primitives.TextBoxBase
@@ -207,6 +209,7 @@ namespace System.Windows.Controls.Primitives
 
     public class ToggleButton : global::System.Windows.Controls.Primitives.ButtonBase
     {
+        public bool? IsChecked { get; set; }
     }
 }
 

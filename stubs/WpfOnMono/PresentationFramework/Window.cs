@@ -2,7 +2,8 @@
 // the program derive from or hold, and the members its WinForms code calls. No WPF application
 // runs here: Application.Current stays as the program sets it, its window list is empty, and a
 // WPF window cannot be shown (ShowDialog throws, as the program's own error handling expects of a
-// failing window).
+// failing window). A WPF user control that a WinForms form builds gets its named elements as
+// blank elements (LoadComponent).
 using System.Collections;
 
 namespace System.Windows
@@ -47,6 +48,19 @@ namespace System.Windows
         public ShutdownMode ShutdownMode { get; set; }
 
         public WindowCollection Windows { get; } = new WindowCollection();
+
+        // There is no XAML reader here. A WinForms form that hosts a WPF user control still builds
+        // it: the control's named elements (its fields of WPF element types) are made as blank
+        // elements, so its code-behind runs; nothing is ever shown.
+        public static void LoadComponent(object component, Uri resourceLocator)
+        {
+            const Reflection.BindingFlags flags = Reflection.BindingFlags.Instance | Reflection.BindingFlags.Public | Reflection.BindingFlags.NonPublic | Reflection.BindingFlags.DeclaredOnly;
+            foreach (var f in component.GetType().GetFields(flags))
+            {
+                if (f.GetValue(component) == null && typeof(FrameworkElement).IsAssignableFrom(f.FieldType) && !f.FieldType.IsAbstract && f.FieldType.GetConstructor(Type.EmptyTypes) != null)
+                    f.SetValue(component, Activator.CreateInstance(f.FieldType));
+            }
+        }
     }
 
     public sealed class WindowCollection : ICollection
@@ -68,6 +82,11 @@ namespace System.Windows.Controls
     }
 
     public class ContentControl : Control
+    {
+        public object Content { get; set; }
+    }
+
+    public class ScrollViewer : ContentControl
     {
     }
 }
