@@ -5,6 +5,8 @@ namespace System.Windows
 {
     public class UIElement : Media.Visual
     {
+        public bool IsEnabled { get; set; } = true;
+        public Visibility Visibility { get; set; }
     }
 }
 

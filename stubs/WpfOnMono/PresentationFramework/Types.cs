@@ -56,6 +56,9 @@ namespace System.Windows.Controls
 
     public class ComboBox : global::System.Windows.Controls.Primitives.Selector
     {
+        public static readonly global::System.Windows.DependencyProperty TextProperty;
+
+        public bool IsEditable { get; set; }
     }
 
     public class ContextMenu : global::System.Windows.Controls.Primitives.MenuBase
@@ -109,6 +112,7 @@ namespace System.Windows.Controls
 
     public class ItemsControl : global::System.Windows.Controls.Control
     {
+        public global::System.Collections.IEnumerable ItemsSource { get; set; }
     }
 
     public class ItemsPanelTemplate : global::System.Windows.FrameworkTemplate
@@ -133,6 +137,16 @@ namespace System.Windows.Controls
 
     public class Panel : global::System.Windows.FrameworkElement
     {
+        public UIElementCollection Children { get; } = new UIElementCollection();
+    }
+
+    public class UIElementCollection : global::System.Collections.ObjectModel.Collection<global::System.Windows.UIElement>
+    {
+        public new int Add(global::System.Windows.UIElement element)
+        {
+            base.Add(element);
+            return Count - 1;
+        }
     }
 
     public class ProgressBar : global::System.Windows.Controls.Primitives.RangeBase
@@ -157,6 +171,7 @@ namespace System.Windows.Controls
 
     public class StackPanel : global::System.Windows.Controls.Panel
     {
+        public Orientation Orientation { get; set; }
     }
 
     public class TabControl : global::System.Windows.Controls.Primitives.Selector
@@ -165,6 +180,12 @@ namespace System.Windows.Controls
 
     public class TabItem : global::System.Windows.Controls.HeaderedContentControl
     {
+    }
+
+    public enum Orientation
+    {
+        Horizontal = 0,
+        Vertical = 1,
     }
 
     public class TextBlock : global::System.Windows.FrameworkElement

@@ -12,6 +12,12 @@ namespace System.Windows
     {
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
+        public object DataContext { get; set; }
+        public double Width { get; set; }
+
+        // No binding runs here.
+        public Data.BindingExpressionBase SetBinding(DependencyProperty dp, Data.BindingBase binding) => null;
+
         public string Name { get; set; }
     }
 
@@ -109,5 +115,24 @@ namespace System.Windows.Data
 
     public interface IMultiValueConverter
     {
+    }
+
+    public enum BindingMode { TwoWay = 0, OneWay = 1, OneTime = 2, OneWayToSource = 3, Default = 4 }
+
+    public enum UpdateSourceTrigger { Default = 0, PropertyChanged = 1, LostFocus = 2, Explicit = 3 }
+
+    public abstract class BindingBase
+    {
+    }
+
+    public abstract class BindingExpressionBase
+    {
+    }
+
+    public class Binding : BindingBase
+    {
+        public Binding(string path) { }
+        public BindingMode Mode { get; set; }
+        public UpdateSourceTrigger UpdateSourceTrigger { get; set; }
     }
 }

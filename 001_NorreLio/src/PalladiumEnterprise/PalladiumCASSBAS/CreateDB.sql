@@ -925,7 +925,7 @@ CREATE TABLE [dbo].[tblCoOpts] (
     [decDimensionFactor] decimal(19,4) NULL DEFAULT 1,
     [bitActivateProcessingDocument] bit NULL DEFAULT 0,
     [intDepreciationCalculationMethod] int NULL DEFAULT 0,
-    [strDimUnitOfMeasure] nvarchar(100) NULL,
+    [strDimUnitOfMeasure] nvarchar(100) NULL DEFAULT 'kg',
     [strGLAccountSegment] nvarchar(255) NULL,
     [intBlockOverCreditLimitINV] int NULL DEFAULT 0,
     [decBlockOverCreditLimitINV] decimal(19,4) NULL DEFAULT 0,

@@ -1,0 +1,101 @@
+' 001's item card (frmInvItem, the Inventory panel's Items item): a new item filed from the card
+' with its location's account set, then opened again on that item, changed and filed, against the
+' sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class InvItemTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub NewItemIsFiledAndEditedFromTheCard()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('SHOP', 0, 'Shop', 0)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("UPDATE tblInvCat SET bitDefault = 1 WHERE strCategory = 'GEN'")
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvCategories = True, .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstErrors As New List(Of String)
+            Dim blnFiled(1) As Boolean
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Items").Tag))
+                                End Using
+                                Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
+                                    frm.mskPartNumber.Text = "GAD-1"
+                                    frm.txtDescription.Text = "Gadget"
+                                    frm.txtStockUnits.Text = "Each"
+                                    frm.txtBuyUnits.Text = "Box"
+                                    frm.txtSellUnits.Text = "Each"
+                                    frm.nudBuyToStock.Value = 12
+                                    For i As Integer = 1 To frm.fgAcctSetLoc.Rows.Count - 1
+                                        Edit(frm.fgAcctSetLoc, i, frm.fgAcctSetLoc.Cols("Account Set").Index, "STOCK")
+                                    Next
+                                    frm.OK_Button.PerformClick()
+                                    blnFiled(0) = frm.IsDisposed OrElse Not frm.Visible
+                                End Using
+                                OpenModuleForm("frmInvItem", "GAD-1")
+                                Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
+                                    Assert.Equal("Box", frm.txtBuyUnits.Text)
+                                    Assert.Equal(12D, frm.nudBuyToStock.Value)
+                                    Assert.Equal("MAIN", frm.cboDefaultLoc.Text)
+                                    frm.txtDescription.Text = "Gadget, large"
+                                    frm.cboDefaultLoc.SelectedIndex = frm.cboDefaultLoc.Items.IndexOf("SHOP")
+                                    frm.OK_Button.PerformClick()
+                                    blnFiled(1) = frm.IsDisposed OrElse Not frm.Visible
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.True(lstErrors.Count = 0, String.Join(" // ", lstErrors))
+            Assert.Equal({True, True}, blnFiled)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("Gadget, large|GEN|STOCK|Box|1", value("SELECT strDesc + '|' + strCategory + '|' + strAcctSet + '|' + strBuyUnit + '|' + CAST(intType AS varchar) FROM tblInv WHERE strPartNumber = 'GAD-1'"))
+                For Each strLoc As String In {"MAIN:0", "SHOP:1"}
+                    Assert.Equal("STOCK|" & strLoc.Split(":"c)(1), value("SELECT strAcctSet + '|' + CAST(CAST(bitDefault AS int) AS varchar) FROM tblInvExt WHERE strPartNumber = 'GAD-1' AND strLocName = '" & strLoc.Split(":"c)(0) & "'"))
+                Next
+            End Using
+        End Sub
+
+        ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
+        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+            Assert.True(flx.StartEditing(row, col))
+            flx.Editor.Text = strValue
+            flx.FinishEditing(False)
+        End Sub
+
+    End Class
+
+End Namespace
