@@ -1,6 +1,7 @@
 ' 001's item card (frmInvItem, the Inventory panel's Items item): a new item filed from the card
 ' with its location's account set, then opened again on that item, changed and filed, against the
-' sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+' sample company (CreateDB + InstallCompany) on the SQL Server stand-in; a second new item under a
+' number already taken is refused.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -69,6 +70,21 @@ Namespace Forms
                                     frm.OK_Button.PerformClick()
                                     blnFiled(1) = frm.IsDisposed OrElse Not frm.Visible
                                 End Using
+                                ' A second new item under the same number is refused and the card stays open.
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Items").Tag))
+                                End Using
+                                Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
+                                    frm.mskPartNumber.Text = "GAD-1"
+                                    frm.txtDescription.Text = "Another gadget"
+                                    frm.txtStockUnits.Text = "Each" : frm.txtBuyUnits.Text = "Each" : frm.txtSellUnits.Text = "Each"
+                                    For i As Integer = 1 To frm.fgAcctSetLoc.Rows.Count - 1
+                                        Edit(frm.fgAcctSetLoc, i, frm.fgAcctSetLoc.Cols("Account Set").Index, "STOCK")
+                                    Next
+                                    frm.OK_Button.PerformClick()
+                                    Assert.True(frm.Visible)
+                                    frm.Cancel_Button.PerformClick()
+                                End Using
                             End Sub,
                             Function(dlg)
                                 If Not TypeOf dlg Is frmErrorDialog Then Return False
@@ -76,7 +92,7 @@ Namespace Forms
                                 dlg.Close()
                                 Return True
                             End Function)
-            Assert.True(lstErrors.Count = 0, String.Join(" // ", lstErrors))
+            Assert.Equal({"Item GAD-1 already exists."}, lstErrors)
             Assert.Equal({True, True}, blnFiled)
 
             Using cn As New SqlConnection(strCompany)
