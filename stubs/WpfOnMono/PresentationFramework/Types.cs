@@ -56,6 +56,9 @@ namespace System.Windows.Controls
 
     public class ComboBox : global::System.Windows.Controls.Primitives.Selector
     {
+        public static readonly global::System.Windows.DependencyProperty TextProperty;
+
+        public bool IsEditable { get; set; }
     }
 
     public class ContextMenu : global::System.Windows.Controls.Primitives.MenuBase
@@ -100,6 +103,7 @@ namespace System.Windows.Controls
 
     public class Image : global::System.Windows.FrameworkElement
     {
+        public global::System.Windows.Media.ImageSource Source { get; set; }
     }
 
     public class InkCanvas : global::System.Windows.FrameworkElement
@@ -108,6 +112,7 @@ namespace System.Windows.Controls
 
     public class ItemsControl : global::System.Windows.Controls.Control
     {
+        public global::System.Collections.IEnumerable ItemsSource { get; set; }
     }
 
     public class ItemsPanelTemplate : global::System.Windows.FrameworkTemplate
@@ -132,6 +137,16 @@ namespace System.Windows.Controls
 
     public class Panel : global::System.Windows.FrameworkElement
     {
+        public UIElementCollection Children { get; } = new UIElementCollection();
+    }
+
+    public class UIElementCollection : global::System.Collections.ObjectModel.Collection<global::System.Windows.UIElement>
+    {
+        public new int Add(global::System.Windows.UIElement element)
+        {
+            base.Add(element);
+            return Count - 1;
+        }
     }
 
     public class ProgressBar : global::System.Windows.Controls.Primitives.RangeBase
@@ -156,6 +171,7 @@ namespace System.Windows.Controls
 
     public class StackPanel : global::System.Windows.Controls.Panel
     {
+        public Orientation Orientation { get; set; }
     }
 
     public class TabControl : global::System.Windows.Controls.Primitives.Selector
@@ -166,8 +182,15 @@ namespace System.Windows.Controls
     {
     }
 
+    public enum Orientation
+    {
+        Horizontal = 0,
+        Vertical = 1,
+    }
+
     public class TextBlock : global::System.Windows.FrameworkElement
     {
+        public string Text { get; set; }
     }
 
     public class TextBox : global::System.Windows.Controls.Primitives.TextBoxBase
@@ -211,6 +234,7 @@ namespace System.Windows.Controls.Primitives
 
     public class ToggleButton : global::System.Windows.Controls.Primitives.ButtonBase
     {
+        public bool? IsChecked { get; set; }
     }
 }
 

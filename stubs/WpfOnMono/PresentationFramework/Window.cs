@@ -2,7 +2,8 @@
 // the program derive from or hold, and the members its WinForms code calls. No WPF application
 // runs here: Application.Current stays as the program sets it, its window list is empty, and a
 // WPF window cannot be shown (Show and ShowDialog throw, as the program's own error handling expects of a
-// failing window).
+// failing window). A WPF user control that a WinForms form builds gets its named elements as
+// blank elements (LoadComponent).
 using System.Collections;
 
 namespace System.Windows
@@ -11,9 +12,13 @@ namespace System.Windows
     {
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
-        public string Name { get; set; }
-
         public object DataContext { get; set; }
+        public double Width { get; set; }
+
+        // No binding runs here.
+        public Data.BindingExpressionBase SetBinding(DependencyProperty dp, Data.BindingBase binding) => null;
+
+        public string Name { get; set; }
     }
 
     public class Window : Controls.ContentControl
@@ -54,6 +59,19 @@ namespace System.Windows
         public ShutdownMode ShutdownMode { get; set; }
 
         public WindowCollection Windows { get; } = new WindowCollection();
+
+        // There is no XAML reader here. A WinForms form that hosts a WPF user control still builds
+        // it: the control's named elements (its fields of WPF element types) are made as blank
+        // elements, so its code-behind runs; nothing is ever shown.
+        public static void LoadComponent(object component, Uri resourceLocator)
+        {
+            const Reflection.BindingFlags flags = Reflection.BindingFlags.Instance | Reflection.BindingFlags.Public | Reflection.BindingFlags.NonPublic | Reflection.BindingFlags.DeclaredOnly;
+            foreach (var f in component.GetType().GetFields(flags))
+            {
+                if (f.GetValue(component) == null && typeof(FrameworkElement).IsAssignableFrom(f.FieldType) && !f.FieldType.IsAbstract && f.FieldType.GetConstructor(Type.EmptyTypes) != null)
+                    f.SetValue(component, Activator.CreateInstance(f.FieldType));
+            }
+        }
     }
 
     public sealed class WindowCollection : ICollection
@@ -76,6 +94,11 @@ namespace System.Windows.Controls
 
     public class ContentControl : Control
     {
+        public object Content { get; set; }
+    }
+
+    public class ScrollViewer : ContentControl
+    {
     }
 }
 
@@ -97,5 +120,24 @@ namespace System.Windows.Data
 
     public interface IMultiValueConverter
     {
+    }
+
+    public enum BindingMode { TwoWay = 0, OneWay = 1, OneTime = 2, OneWayToSource = 3, Default = 4 }
+
+    public enum UpdateSourceTrigger { Default = 0, PropertyChanged = 1, LostFocus = 2, Explicit = 3 }
+
+    public abstract class BindingBase
+    {
+    }
+
+    public abstract class BindingExpressionBase
+    {
+    }
+
+    public class Binding : BindingBase
+    {
+        public Binding(string path) { }
+        public BindingMode Mode { get; set; }
+        public UpdateSourceTrigger UpdateSourceTrigger { get; set; }
     }
 }
