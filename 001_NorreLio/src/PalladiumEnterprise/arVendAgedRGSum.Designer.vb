@@ -1,4 +1,5 @@
 Namespace NorreLio.PalladiumEnterprise
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class arVendAgedRGSum
     Inherits GrapeCity.ActiveReports.SectionReport
 

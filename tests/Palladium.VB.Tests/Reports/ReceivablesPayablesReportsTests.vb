@@ -1,5 +1,5 @@
-' The AR and AP panels' reports (frmMain_AR, frmMain_AP): customer aged, customer and vendor
-' transactions, each opened from its panel item as the landing page
+' The AR and AP panels' reports (frmMain_AR, frmMain_AP): customer and vendor aged, customer and
+' vendor transactions, each opened from its panel item as the landing page
 ' does and run from its setup on the sample company (CreateDB + InstallCompany) with posted
 ' documents: Blue Bay Traders owes 115.00 on a June invoice and 150.00 on an April one (200.00 less
 ' a receipt of 50.00); Acme Supplies is owed 230.00 on a June supplier invoice. The reports' totals
@@ -96,7 +96,11 @@ Namespace Reports
                         Assert.Equal({"Blue Bay Traders Balance Forward 0.00", "Blue Bay Traders Invoice 200.00", "Blue Bay Traders Receipt 150.00", "Blue Bay Traders Invoice 265.00"},
                                      Rows(rpt.DsCustTran1.Tables("CustomerTransactions"), "{0} {1} {2:0.00}", "Customername", "Transaction", "Balance").Where(Function(s) s.StartsWith("Blue Bay")).ToArray())
                     End Using
-                    ' Vendor transactions.
+                    ' Vendor aged and vendor transactions.
+                    Using frm = OpenReport(Of frmRptVendorAgedR, frmRptVendorAgedRSet)(ap, "Aged", Sub(s) s.optSummary.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arVendAgedRGSum)(frm, "aReportG")
+                        Assert.Equal({"Acme Supplies 230.00 230.00"}, Rows(rpt.DsVendorAgedRGSum1.Tables("tblVendorAged"), "{0} {1:0.00} {2:0.00}", "Name", "AmountTotal", "Amount1"))
+                    End Using
                     Using frm = OpenReport(Of frmRptVendorTrans, frmRptVendorTransSetup)(ap, "Transactions",
                         Sub(s)
                             s.optAll.Checked = True
