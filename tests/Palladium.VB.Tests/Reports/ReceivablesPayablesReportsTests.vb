@@ -23,7 +23,8 @@ Namespace Reports
             Me.server = server
         End Sub
 
-        Private Sub CreateSample()
+        ''' <summary>The sample company with the documents above posted, and any further rows.</summary>
+        Friend Shared Sub CreateSample(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String)
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
@@ -39,6 +40,7 @@ Namespace Reports
                         "VALUES (1, 'Acme Supplies', '2026-06-01', '2026-06-01', 'Administrator', 'PI-000000001', 'A-1001', 1, 230, 'ZAR', 0, 1, 0, '2026-07-01')")
             batches.Add("INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 230, 1, 0, 0, 0, 230)")
             batches.Add("UPDATE tblVendors SET decBalDue = 230 WHERE strVendName = 'Acme Supplies'")
+            batches.AddRange(strExtraSql)
             batches.Add("UPDATE tblCoOpts SET intRecPeriod1 = 30, intRecPeriod2 = 60, intRecPeriod3 = 90, intPayPeriod1 = 30, intPayPeriod2 = 60, intPayPeriod3 = 90")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
@@ -53,7 +55,7 @@ Namespace Reports
         End Sub
 
         ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, its viewer opens).</summary>
-        Private Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
+        Friend Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
             Dim lvw As ListView = DirectCast(panel.Controls.Find("lvwReports", True)(0), ListView)
             Dim strTag As String = CStr(lvw.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text.Contains(strItem)).Tag)
             Assert.StartsWith(GetType(TViewer).Name, strTag)
@@ -69,7 +71,7 @@ Namespace Reports
 
         <Fact>
         Public Sub AgedAndTransactionReportsAgreeWithTheBalances()
-            CreateSample()
+            CreateSample(server)
             Using main As New frmMain, ar As New frmMain_AR, ap As New frmMain_AP
                 mSystemVariables.MainForm = main
                 Try
