@@ -1,0 +1,34 @@
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' Typed report over the embedded crSalesPersonsTargets.rpt, the Crystal view of
+''' the report its cached class (CachedcrSalesPersonsTargets) hands to the Crystal viewer.
+''' </summary>
+Public Class crSalesPersonsTargets
+
+    Inherits CrystalDecisions.CrystalReports.Engine.ReportClass
+
+    Public Overrides Property ResourceName() As String
+        Get
+            Return "crSalesPersonsTargets.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+
+    Public Overrides Property NewGenerator() As Boolean
+        Get
+            Return True
+        End Get
+        Set(ByVal value As Boolean)
+        End Set
+    End Property
+
+    Public Overrides Property FullResourceName() As String
+        Get
+            Return "NorreLio.PalladiumEnterprise.crSalesPersonsTargets.rpt"
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
+End Class
+End Namespace
