@@ -1,5 +1,5 @@
-' The AR and AP panels' reports (frmMain_AR, frmMain_AP): customer aged, customer and vendor
-' transactions, each opened from its panel item as the landing page
+' The AR and AP panels' reports (frmMain_AR, frmMain_AP): customer and vendor aged, customer and
+' vendor transactions, each opened from its panel item as the landing page
 ' does and run from its setup on the sample company (CreateDB + InstallCompany) with posted
 ' documents: Blue Bay Traders owes 115.00 on a June invoice and 150.00 on an April one (200.00 less
 ' a receipt of 50.00); Acme Supplies is owed 230.00 on a June supplier invoice. The reports' totals
@@ -23,7 +23,8 @@ Namespace Reports
             Me.server = server
         End Sub
 
-        Private Sub CreateSample()
+        ''' <summary>The sample company with the documents above posted, and any further rows.</summary>
+        Friend Shared Sub CreateSample(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String)
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
@@ -39,6 +40,7 @@ Namespace Reports
                         "VALUES (1, 'Acme Supplies', '2026-06-01', '2026-06-01', 'Administrator', 'PI-000000001', 'A-1001', 1, 230, 'ZAR', 0, 1, 0, '2026-07-01')")
             batches.Add("INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 230, 1, 0, 0, 0, 230)")
             batches.Add("UPDATE tblVendors SET decBalDue = 230 WHERE strVendName = 'Acme Supplies'")
+            batches.AddRange(strExtraSql)
             batches.Add("UPDATE tblCoOpts SET intRecPeriod1 = 30, intRecPeriod2 = 60, intRecPeriod3 = 90, intPayPeriod1 = 30, intPayPeriod2 = 60, intPayPeriod3 = 90")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
@@ -53,7 +55,7 @@ Namespace Reports
         End Sub
 
         ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, its viewer opens).</summary>
-        Private Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
+        Friend Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
             Dim lvw As ListView = DirectCast(panel.Controls.Find("lvwReports", True)(0), ListView)
             Dim strTag As String = CStr(lvw.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text.Contains(strItem)).Tag)
             Assert.StartsWith(GetType(TViewer).Name, strTag)
@@ -69,7 +71,7 @@ Namespace Reports
 
         <Fact>
         Public Sub AgedAndTransactionReportsAgreeWithTheBalances()
-            CreateSample()
+            CreateSample(server)
             Using main As New frmMain, ar As New frmMain_AR, ap As New frmMain_AP
                 mSystemVariables.MainForm = main
                 Try
@@ -96,7 +98,11 @@ Namespace Reports
                         Assert.Equal({"Blue Bay Traders Balance Forward 0.00", "Blue Bay Traders Invoice 200.00", "Blue Bay Traders Receipt 150.00", "Blue Bay Traders Invoice 265.00"},
                                      Rows(rpt.DsCustTran1.Tables("CustomerTransactions"), "{0} {1} {2:0.00}", "Customername", "Transaction", "Balance").Where(Function(s) s.StartsWith("Blue Bay")).ToArray())
                     End Using
-                    ' Vendor transactions.
+                    ' Vendor aged and vendor transactions.
+                    Using frm = OpenReport(Of frmRptVendorAgedR, frmRptVendorAgedRSet)(ap, "Aged", Sub(s) s.optSummary.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arVendAgedRGSum)(frm, "aReportG")
+                        Assert.Equal({"Acme Supplies 230.00 230.00"}, Rows(rpt.DsVendorAgedRGSum1.Tables("tblVendorAged"), "{0} {1:0.00} {2:0.00}", "Name", "AmountTotal", "Amount1"))
+                    End Using
                     Using frm = OpenReport(Of frmRptVendorTrans, frmRptVendorTransSetup)(ap, "Transactions",
                         Sub(s)
                             s.optAll.Checked = True
