@@ -15,7 +15,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' </summary>
 Public Class clFormVendorReconReport
     Private myDataSet As dsVendorRecon
-    Dim dal As Palladium.DAL.DAL
+    Dim dal As Global.Palladium.DAL.DAL
     Friend uidYearID As Guid
     Private mstrVendorNo As String = ""
     Private mdteReconDate As DateTime
@@ -73,7 +73,7 @@ Public Class clFormVendorReconReport
             p7.Value = mSystemVariables.PL_NameVendors
             aReport.Parameters("VendorName").Values.Add(p7)
 
-            Dim frmReportViewer As New RptReportViewer(aReport)
+            Dim frmReportViewer As New RptReportViewer(aReport, True)
             frmReportViewer.objUserControl = Me
             frmReportViewer.objParentForm = OwnerForm
 
@@ -125,7 +125,7 @@ Public Class clFormVendorReconReport
 
         Try
             ' The DAL is created once and reused on later loads.
-            If dal Is Nothing Then dal = New Palladium.DAL.DAL(Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
+            If dal Is Nothing Then dal = New Global.Palladium.DAL.DAL(Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
 
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
             myDataSet = New dsVendorRecon

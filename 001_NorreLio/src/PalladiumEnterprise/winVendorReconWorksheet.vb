@@ -272,11 +272,11 @@ Namespace NorreLio.PalladiumEnterprise
 
                 Select Case result
 
-                    Case DialogResult.Yes
+                    Case Windows.Forms.DialogResult.Yes
                         blnPInt = True
-                    Case DialogResult.No
+                    Case Windows.Forms.DialogResult.No
                         blnPInt = False
-                    Case DialogResult.Cancel
+                    Case Windows.Forms.DialogResult.Cancel
                         Exit Sub
 
                 End Select

@@ -1309,14 +1309,14 @@ Namespace NorreLio.PalladiumEnterprise
 
                 Dim DalD As New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
 
-                Dim DocSearch As New Document
+                Dim DocSearch As New Global.Palladium.DAL.Document
                 DocSearch.strDocumentNumber = strTempGuid
 
                 ' Attachments added before recording are stored under the temporary GUID key. They
                 ' are re-keyed to "Doc-" plus the new id, which is the key LoadReconData uses for
                 ' a recorded recon. This runs after the commit and outside the transaction, on a
                 ' separate DAL instance.
-                Dim docs As List(Of Document) = DalD.Documents_Search(DocSearch)
+                Dim docs As List(Of Global.Palladium.DAL.Document) = DalD.Documents_Search(DocSearch)
                 For Each aDoc In docs
                     aDoc.strDocumentNumber = "Doc-" & lngVendorReconId.ToString
                     DalD.Documents_Save(aDoc)
