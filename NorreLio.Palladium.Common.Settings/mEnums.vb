@@ -84,6 +84,7 @@ Public Module mEnums
         PL_Service = 4
         ItemService = 4
         LabourItem = 4
+        Labour = 4
         TimeSheet = 4
         ItemNonStock = 4
         EnNonStock = 4
@@ -99,6 +100,13 @@ Public Module mEnums
         eBuyout = 11
         External = 11
         Allocated = 12
+    End Enum
+
+    ''' <summary>A user's sales entry mode (clUserSet.SalesEntryMode): which item picker a new line opens.</summary>
+    Public Enum PL_PurchSalesModeType
+        Items = 0
+        Service = 1
+        Journal = 2
     End Enum
 
     Public Enum PL_AllocationSource

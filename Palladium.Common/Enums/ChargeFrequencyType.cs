@@ -8,6 +8,7 @@ namespace Palladium.Common.Enums
         Monthly = 2,
         Quarterly = 3,
         SixMonthly = 4,
-        Yearly = 5
+        Yearly = 5,
+        Annually = 5
     }
 }

@@ -17,64 +17,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class winContractBillingInvoices
     Inherits System.Windows.Window
 
-    Private parentForm As System.Windows.Forms.Form
-    Friend WithEvents frmContractBill As winContractBillingInvoices
-    Friend WithEvents mnuStrip As System.Windows.Controls.Menu
-    Friend WithEvents mnuFile As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFileNew As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFileOpen As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFileRecord As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFilePrint As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFilePreview As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFileEmail As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFileFormsSetup As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuFileClose As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuEdit As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuEditAdjust As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuNavPrevious As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuNavNext As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuNavPreviousNumber As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuNavNextNumber As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuNavHome As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuReportUserEntered As System.Windows.Controls.MenuItem
-    Friend WithEvents tbtMain As System.Windows.Controls.ToolBarTray
-    Friend WithEvents tbMain As System.Windows.Controls.ToolBar
-    Friend WithEvents btnNew As System.Windows.Controls.Button
-    Friend WithEvents btnOpen As System.Windows.Controls.Button
-    Friend WithEvents btnPrev As System.Windows.Controls.Button
-    Friend WithEvents btnNext As System.Windows.Controls.Button
-
-    Friend WithEvents dgDocItems As Global.DevExpress.Xpf.Grid.GridControl
-
-    Friend WithEvents strNumbers As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strDescription As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strQty As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strPrice As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strDiscount As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strTaxCodes As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strTaxs As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strAmount As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents strTaxObject As Global.DevExpress.Xpf.Grid.GridColumn
-
-    Friend WithEvents tableView1 As Global.DevExpress.Xpf.Grid.TableView
-
-    Friend WithEvents cboSalesPerson As Global.System.Windows.Controls.ComboBox
-
-    ''' <summary>
-    ''' blnLoadingInv must be True while a document loads, so that filling cboSalesPerson does not
-    ''' raise the approval prompt.
-    ''' </summary>
-    Public blnLoadingInv As Boolean
-    Dim blnAbnormalexit As Boolean
-    Private blnCustomerSelected As Boolean
     'Start INC0047629: Expand Country
     'catch any changes to the cboSalesPerson item list
     Private Sub cboSalesPerson_SelectionChanged(sender As Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles cboSalesPerson.SelectionChanged

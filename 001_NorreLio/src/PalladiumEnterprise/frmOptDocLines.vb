@@ -74,5 +74,10 @@ Public Class frmOptDocLines
         Me.Close()
     End Sub
 
+    ''' <summary>Lets the line fields be changed or only read (the contract billing invoice opens them read-only once it cannot be recorded).</summary>
+    Public Sub AllowEditing(ByVal blnAllow As Boolean)
+        flxOptional.AllowEditing = blnAllow
+    End Sub
+
 End Class
 End Namespace

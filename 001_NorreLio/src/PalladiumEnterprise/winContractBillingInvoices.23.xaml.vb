@@ -34,7 +34,7 @@ Partial Public Class winContractBillingInvoices
         Dim lngDeliveryRateType As Integer = 0
         Dim dcAmount As Decimal = 0
         Dim rdr As SqlDataReader
-        Dim DeliveryDT As New Data.DataTable
+        Dim DeliveryDT As New System.Data.DataTable
         Dim dec_Distance As Decimal = 0
         Dim decQty As Decimal = 0
         Dim decTotalQty As Decimal = 0
@@ -118,7 +118,7 @@ Partial Public Class winContractBillingInvoices
                 ' Selections already kept in memory are shown as they are, and the rate tables are
                 ' not read again. They are cleared only when the delivery method changes or a new
                 ' selection is confirmed, so edits to items or weights do not reprice until then.
-                For Each ObjRow As Data.DataRow In dtDeliveryCosts.Rows
+                For Each ObjRow As System.Data.DataRow In dtDeliveryCosts.Rows
                     Dim flgR As C1.Win.C1FlexGrid.Row = dialog.flxDeliveryCosts.Rows.Add
                     flgR.Item(0) = ObjRow.Item("bitIncluded")
                     flgR.Item(1) = ObjRow.Item("strPartNumber")
@@ -341,7 +341,7 @@ Partial Public Class winContractBillingInvoices
                             ' Row 0 is the header. Reading stops at the first row with no part
                             ' number.
                             If IsNothing(dialog.flxDeliveryCosts.Rows(intRows).Item(1)) = True Then Exit For
-                            Dim drow As Data.DataRow = dtDeliveryCosts.Rows.Add()
+                            Dim drow As System.Data.DataRow = dtDeliveryCosts.Rows.Add()
                             drow.Item(0) = dialog.flxDeliveryCosts.Rows(intRows).Item(0)
                             drow.Item(1) = dialog.flxDeliveryCosts.Rows(intRows).Item(1)
                             drow.Item(2) = dialog.flxDeliveryCosts.Rows(intRows).Item(2)

@@ -17,7 +17,7 @@ Partial Public Class winContractBillingInvoices
     ''' discard prompt or the number lookup fails, and True once the reset has run. ForceClear skips
     ''' the prompt.
     ''' </summary>
-    Friend Function ClearForm(ForceClear As Boolean, Optional ClearCustNumber As Boolean = True) As Boolean
+    Friend Function ClearForm(Optional ForceClear As Boolean = False, Optional ClearCustNumber As Boolean = True) As Boolean
 
         Dim frm As New winContractBillingInvoices
         Dim objItem As TestObject         'ITEM #6.32

@@ -65,7 +65,6 @@ Partial Public Class winContractBillingInvoices
         For Each itemPricelistbystartEnddate As PriceListByStartEndDate In _PricelistbystartEnddate
             Dim dtestart = Convert.ToDateTime(itemPricelistbystartEnddate.strStartDate)
             Dim dteend = Convert.ToDateTime(itemPricelistbystartEnddate.strEndDate)
-            Dim dtedocdate = dteDocDate
 
             If dtedocdate >= dtestart AndAlso dtedocdate <= dteend Then
                 If (itemPricelistbystartEnddate.bitPromotionalPricing = True AndAlso Not IsNothing(itemPricelistbystartEnddate.decPromotionalPrice)) Then

@@ -16,7 +16,6 @@ Namespace NorreLio.PalladiumEnterprise
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
 Partial Public Class winContractBillingInvoices
     Inherits System.Windows.Window
-    Implements System.Windows.Markup.IComponentConnector
 
     Private parentForm As Form
     Private dal As Global.Palladium.DAL.DAL
