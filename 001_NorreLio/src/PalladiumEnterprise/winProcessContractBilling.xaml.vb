@@ -341,7 +341,7 @@ Public Class winProcessContractBilling
                                     d.lngDocumentID = Nothing
                                     dalDocuments.Documents_Save(d)
                                 Next
-                                General.SetExistingFiles(rowView(7).ToString, PL_CurrentConnectionString, .btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
+                                Global.Palladium.Controls.General.SetExistingFiles(rowView(7).ToString, PL_CurrentConnectionString, .btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
 
                                 'Set the payment method
                                 .cboPayment.SelectedIndex = .cboPayment.FindStringExact(strOriginalContDocID)
@@ -1457,7 +1457,7 @@ Public Class winProcessContractBilling
 
     Private Sub tableView1_MouseWheel(sender As Object, e As Input.MouseWheelEventArgs)
         Try
-            Diagnostics.Debugger.Break()
+            System.Diagnostics.Debugger.Break()
         Catch ex As Exception
         End Try
     End Sub
