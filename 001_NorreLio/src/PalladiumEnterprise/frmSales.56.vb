@@ -43,18 +43,18 @@ Partial Public Class frmSales
             If TransactionType = SalesType.Invoice Or TransactionType = SalesType.CreditNote Then
                 For I As Integer = 1 To flxSales.Rows.Count - 1
                     If CInt(flxSales.Item(I, 15)) = 1 Then
-                        Dim totalRows As Object = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 72)).Sum(Function(s) s.decIssueQty)
+                        Dim totalRows As Object = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, intId)).Sum(Function(s) s.decIssueQty)
                         If blnAdjusting Or blnAdjustingDA Then
                             totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 74)).Sum(Function(s) s.decIssueQty)
                         Else
-                            If Not String.IsNullOrWhiteSpace(flxSales.Item(flxSales.Row, 67)) Then
-                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(flxSales.Row, 68)).Sum(Function(s) s.decIssueQty)
-                            ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(flxSales.Row, 66)) Then
-                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(flxSales.Row, 77)).Sum(Function(s) s.decIssueQty)
-                            ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(flxSales.Row, 88)) Then
-                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(flxSales.Row, 90)).Sum(Function(s) s.decIssueQty)
-                            ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(flxSales.Row, 92)) Then
-                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(flxSales.Row, 94)).Sum(Function(s) s.decIssueQty)
+                            If Not String.IsNullOrWhiteSpace(flxSales.Item(I, 67)) Then
+                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 68)).Sum(Function(s) s.decIssueQty)
+                            ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(I, 66)) Then
+                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 77)).Sum(Function(s) s.decIssueQty)
+                            ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(I, 88)) Then
+                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 90)).Sum(Function(s) s.decIssueQty)
+                            ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(I, 92)) Then
+                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 94)).Sum(Function(s) s.decIssueQty)
                             End If
                         End If
 

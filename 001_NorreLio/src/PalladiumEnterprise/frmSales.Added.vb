@@ -10,7 +10,7 @@ Partial Public Class frmSales
     ''' <summary>
     ''' The form's setup: the company's sales options from tblCoOpts (as the sales invoice view reads
     ''' them), the sales tender types in the payment combo (as the contract billing invoices fill
-    ''' theirs) and the sales tax codes of a new document.
+    ''' theirs), the optional fields, the sales tax codes, then a new document.
     ''' </summary>
     Private Sub LoadTheForm()
         Try
@@ -103,11 +103,29 @@ Partial Public Class frmSales
                 End While
             End Using
 
+            ' The optional document fields' captions and whether each is required (tblOptFields), as
+            ' the contract billing invoices read them: fields 1 to 12 are combos, 13 and 14 dates.
+            dicMandatoryFields = New Dictionary(Of String, Boolean)
+            Using rdrOpt As SqlDataReader = New SqlCommand("SELECT strRecDoc1, strRecDoc2, strRecDoc3, strRecDoc4, strRecDoc5, strRecDoc6, strRecDoc7, strRecDoc8, strRecDoc9, strRecDoc10, strRecDoc11, strRecDoc12, strRecDoc13, strRecDoc14, bitRecDoc1, bitRecDoc2, bitRecDoc3, bitRecDoc4, bitRecDoc5, bitRecDoc6, bitRecDoc7, bitRecDoc8, bitRecDoc9, bitRecDoc10, bitRecDoc11, bitRecDoc12, bitRecDoc13, bitRecDoc14 FROM tblOptFields", cn).ExecuteReader
+                While rdrOpt.Read
+                    For intField As Integer = 1 To 14
+                        If Len(CStr(rdrOpt(intField - 1))) > 0 Then
+                            Controls.Find("lblField" & intField, True)(0).Text = CStr(rdrOpt(intField - 1)) & ":"
+                            dicMandatoryFields.Add(If(intField > 12, "dtpField", "cboField") & intField, CBool(rdrOpt(intField + 13)))
+                        End If
+                    Next
+                End While
+            End Using
+
             oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn)
             DefaultOptions = New Global.Palladium.DataAccess.Repository.CommonAccessDB().GetDefaultNotesForVB()
         Catch ex As Exception
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
+        ' The window's title names the document; ClearForm shows it in capitals as the document type.
+        Text = If(TransactionType = SalesType.SalesOrder, "Sales Order", If(TransactionType = SalesType.Quote, "Quote", If(TransactionType = SalesType.CreditRequest, "Credit Request", If(TransactionType = SalesType.CreditNote, "Credit Note", "Invoice"))))
+        ' A new document, as the delivery advice form ends its load: the next number and an empty grid.
+        ClearForm(True, True)
     End Sub
 
     Private Sub LockDownAfterRecord()

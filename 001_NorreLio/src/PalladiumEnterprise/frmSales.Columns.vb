@@ -30,8 +30,9 @@ Partial Public Class frmSales
     Private Const COL_DOC_QTY As Integer = SalesGridCols.StockQty
     Private Const COL_UNIT_BACKUP As Integer = SalesGridCols.StockUnit
     Private Const COL_INV_QTY As Integer = SalesGridCols.OrigSOQtyStock
-    Private Const COL_SERIAL_NUMBER As Integer = SalesGridCols.SerialLot
-    Private Const COL_SERIAL_NUMBER_BACKUP As Integer = SalesGridCols.InventorySerialNumber
+    ' The serial flag (43) and its status text ("Unassigned", 42), as the record's serial check and the loads read them.
+    Private Const COL_SERIAL_NUMBER As Integer = SalesGridCols.InventorySerialNumber
+    Private Const COL_SERIAL_NUMBER_BACKUP As Integer = SalesGridCols.SerialLot
     Private Const COL_SEL_PRICE_BACKUP As Integer = SalesGridCols.OrigPrice
     Private Const COL_UNIT_MULTIPLIER As Integer = SalesGridCols.SellFromStock
     Private Const COL_REMAINING_QTY As Integer = SalesGridCols.RemainOnSOStock
@@ -200,7 +201,8 @@ Partial Public Class frmSales
         BinCode = SalesGridCols.BinCode
         AssignStatus = SalesGridCols.InventorySerialNumber
         AssignedQty = SalesGridCols.StockQty
-        Assigned = SalesGridCols.SerialDimentionFlag
+        ' 1 for a stock item's line, the lines that issue from a bin (as the record's bin check reads them).
+        Assigned = SalesGridCols.Type
         RowId = SalesGridCols.RowId
         BinId = SalesGridCols.BinId
         CreditedLocation = SalesGridCols.OldLocation

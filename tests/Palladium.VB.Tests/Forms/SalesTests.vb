@@ -24,7 +24,7 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             mSysVariables.dteSessionDate = #6/15/2026#
-            Dim strDocType As String = Nothing, strTender As String = Nothing
+            Dim strDocType As String = Nothing, strTender As String = Nothing, strDocNumber As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -33,14 +33,17 @@ Namespace Forms
                                     End Using
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
                                         strDocType = frm.lblDocType.Text
-                                        strTender = frm.cboPayment.Text
+                                        strDocNumber = frm.txtDocNumber.Text
+                                        strTender = String.Join(",", frm.cboPayment.Items.Cast(Of String)())
                                     End Using
                                 End Sub,
                                 Function(dlg) False)
                 mSystemVariables.MainForm = Nothing
             End Using
             Assert.Equal("INVOICE", strDocType)
-            ' The company's sales tenders are loaded (the sample company's one: Cash).
+            ' A new invoice takes the first number (tblLastIDs is empty).
+            Assert.Equal("IN-000000001", strDocNumber)
+            ' The company's sales tenders are listed (the sample company's one: Cash).
             Assert.Equal("Cash", strTender)
         End Sub
 
