@@ -212,9 +212,10 @@ Partial Public Class frmSales
                 If Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For
                 intLine += 1
                 Dim decQty As Decimal = CDec(Val(flxSales(r, COL_QTY)))
-                Dim decTotInc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
+                ' The line's amount (column 13) is before tax, as CalcTotals adds it to the subtotal.
+                Dim decTotExc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
                 Dim decTax As Decimal = CDec(Val(flxSales(r, COL_TAX_AMT)))
-                Dim decTotExc As Decimal = decTotInc - decTax
+                Dim decTotInc As Decimal = decTotExc + decTax
                 Dim decStockQty As Decimal = If(IsNumeric(flxSales(r, COL_DOC_QTY)), CDec(flxSales(r, COL_DOC_QTY)), decQty)
                 cmdLine.Parameters.Clear()
                 With cmdLine.Parameters
@@ -604,9 +605,10 @@ Partial Public Class frmSales
                 If Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For
                 intLine += 1
                 Dim decQty As Decimal = CDec(Val(flxSales(r, COL_QTY)))
-                Dim decTotInc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
+                ' The line's amount (column 13) is before tax, as CalcTotals adds it to the subtotal.
+                Dim decTotExc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
                 Dim decTax As Decimal = CDec(Val(flxSales(r, COL_TAX_AMT)))
-                Dim decTotExc As Decimal = decTotInc - decTax
+                Dim decTotInc As Decimal = decTotExc + decTax
                 Dim decPriceInc As Decimal = CDec(Val(flxSales(r, COL_SEL_PRICE)))
                 cmdLine.Parameters.Clear()
                 With cmdLine.Parameters

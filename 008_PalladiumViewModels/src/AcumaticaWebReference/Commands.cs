@@ -113,18 +113,30 @@ namespace Palladium.ViewModels.AcumaticaWebReference {
 
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/generic/")]
     public enum FilterCondition {
+
+        /// <remarks/>
+        Equals,
     }
 
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/generic/")]
     public enum FilterOperator {
+
+        /// <remarks/>
+        And,
     }
 
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/generic/")]
     public enum ProcessStatus {
+
+        /// <remarks/>
+        NotExists,
     }
 
     [System.Xml.Serialization.XmlTypeAttribute(Namespace="http://www.acumatica.com/generic/")]
     public enum ErrorCode {
+
+        /// <remarks/>
+        Unknown,
     }
 
     [System.SerializableAttribute()]

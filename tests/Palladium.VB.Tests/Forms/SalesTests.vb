@@ -1,6 +1,7 @@
 ' 001's sales documents (frmSales): the Accounts Receivable panel's Sales item opens the sales form
 ' as the landing page's Sales Invoices names it, against the sample company (CreateDB +
 ' InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
@@ -16,6 +17,20 @@ Namespace Forms
         Public Sub New(ByVal server As SqlServerFixture)
             Me.server = server
         End Sub
+
+        ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
+        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+            Assert.True(flx.StartEditing(row, col))
+            flx.Editor.Text = strValue
+            flx.FinishEditing(False)
+        End Sub
+
+        Private Shared Function Scalar(ByVal strCompany As String, ByVal strSql As String) As String
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand(strSql, cn)
+                cn.Open()
+                Return String.Format(Globalization.CultureInfo.InvariantCulture, "{0}", cmd.ExecuteScalar())
+            End Using
+        End Function
 
         <Fact>
         Public Sub SalesItemOpensAnInvoice()
@@ -45,6 +60,71 @@ Namespace Forms
             Assert.Equal("IN-000000001", strDocNumber)
             ' The company's sales tenders are listed (the sample company's one: Cash).
             Assert.Equal("Cash", strTender)
+        End Sub
+
+        <Fact>
+        Public Sub InvoiceForBlueBayIsPostedToItsBalanceTheLedgerAndStock()
+            ' Ten widgets (cost 10) in the main store's bin (selling to customers) under a stock account set; a tender on account.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
+                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim strInvoice As String = Nothing, strReloaded As String = Nothing, blnAsked As Boolean
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        ' What the customer picker's OK leads to; two widgets at 20.00, standard rate, on the first line.
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 8, "20")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
+                                    End Using
+                                    ' Reloaded by its number.
+                                    Using frm As New frmSales
+                                        frm.Show()
+                                        frm.LoadInv(strInvoice)
+                                        strReloaded = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0")
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?" (none is set up).
+                                    If dlg.GetType().Name <> "MessageBoxForm" OrElse blnAsked Then Return False
+                                    blnAsked = True
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("IN-000000001", strInvoice)
+            Assert.Equal("Blue Bay Traders|WIDGET|2", strReloaded)
+            ' Two out of stock, the customer owing the total with tax (2 × 20.00 + 15 %), debited to its receivable account in a balanced journal.
+            Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Dim strTotal As String = Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001'")
+            Assert.Equal(strTotal, Scalar(strCompany, "SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+            Assert.Equal(strTotal, Scalar(strCompany, "SELECT SUM(E.decDebits) - SUM(E.decCredits) FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001' AND E.intGLNumber = '1100'"))
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(E.decDebits) - SUM(E.decCredits) FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001'"))
         End Sub
 
     End Class
