@@ -18,6 +18,19 @@ Partial Public Class frmMain_Home
     Friend WithEvents tsBIDelete As System.Windows.Forms.ToolStripMenuItem
 
 #Region "Browse -> Quick Access"
+    ''' <summary>
+    ''' A quick-access item opens the processing form its Tag names without the "frm" prefix.
+    ''' </summary>
+    Private Sub lvwMenu_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwMenu.ItemActivate
+        If Me.lvwMenu.SelectedItems.Count = 0 Then Exit Sub
+        Try
+            If Global.Palladium.ViewModels.HelperClasses.CommonFunction.UserIsTerminated() Then Exit Sub
+            OpenModuleForm("frm" & CType(Me.lvwMenu.SelectedItems(0).Tag, String))
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
 
 #Region "Native SQL Views"
 

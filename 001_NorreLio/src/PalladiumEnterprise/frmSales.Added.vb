@@ -285,7 +285,7 @@ Partial Public Class frmSales
     ''' Whether the chosen payment type (cboPayment) is an account tender (tblTenderTypes.bitAccount),
     ''' as the contract billing invoices read it: blnOnAccount. An unknown tender leaves it False.
     ''' </summary>
-    Private Sub GetPaymentMethodDetails()
+    Friend Sub GetPaymentMethodDetails()
         Dim blnCloseCN As Boolean = False
         Try
             If cn.State <> ConnectionState.Open Then

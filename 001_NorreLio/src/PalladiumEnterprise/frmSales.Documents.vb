@@ -11,7 +11,7 @@ Partial Public Class frmSales
     ''' delivery advice number theirs. For example, counter 42 gives "IN-000000042".
     ''' AddIncrement changes the counter permanently.
     ''' </summary>
-    Private Function GetNextDocNumber(Optional ByVal AddIncrement As Long = 0) As String
+    Friend Function GetNextDocNumber(Optional ByVal AddIncrement As Long = 0) As String
         Dim strType As String
         Dim strUserPrefix As String
         Dim lngNumber As Long
