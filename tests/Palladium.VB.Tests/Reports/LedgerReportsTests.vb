@@ -2,7 +2,8 @@
 ' balance sheet, general ledger, cash book, taxes), each run from its setup in its viewer on the
 ' sample company (CreateDB and InstallCompany) with two journals posted through clGLEntry.uCommit:
 ' a cash sale (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
-' The report's totals agree with the ledger's.
+' The report's totals agree with the ledger's. The departmental trial balance (frmRptTrialBalDept, which
+' opens its setup itself) splits a third journal, posted in department 1000, from the rest.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -32,18 +33,18 @@ Namespace Reports
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
-            Post("INV1", "Cash sale", "1000", 1150D, False, "4000", 1000D, True, "2400", 150D, True)
-            Post("PAY1", "Rent", "6000", 400D, False, "1000", 400D, True)
+            Post("INV1", "Cash sale", 0, "1000", 1150D, False, "4000", 1000D, True, "2400", 150D, True)
+            Post("PAY1", "Rent", 0, "6000", 400D, False, "1000", 400D, True)
         End Sub
 
-        ''' <summary>One journal through clGLEntry.uCommit: account, amount and credit flag per line.</summary>
-        Private Shared Sub Post(ByVal strSource As String, ByVal strComment As String, ParamArray lines() As Object)
+        ''' <summary>One journal through clGLEntry.uCommit, its lines in department intDept: account, amount and credit flag per line.</summary>
+        Private Shared Sub Post(ByVal strSource As String, ByVal strComment As String, ByVal intDept As Integer, ParamArray lines() As Object)
             mSystemVariables.cn.Open()
             Try
                 Dim tx As SqlTransaction = mSystemVariables.cn.BeginTransaction()
                 Dim GL As New clGLEntry(tx, #6/10/2026#, "ZAR", 1, False) With {.Source = strSource, .Comment = strComment}
                 For i As Integer = 0 To lines.Length - 1 Step 3
-                    GL.AddEntry(CStr(lines(i)), CDec(lines(i + 1)), CBool(lines(i + 2)), strComment, 0)
+                    GL.AddEntry(CStr(lines(i)), CDec(lines(i + 1)), CBool(lines(i + 2)), strComment, intDept)
                 Next
                 GL.uCommit(True, False, False, 0)
                 tx.Commit()
@@ -157,6 +158,27 @@ Namespace Reports
                                  Select(Function(r) String.Format("{0}|{1:0.00}|{2:0.00}", r("AcctNumber"), r("Debits"), r("Credits"))).ToArray())
                 Assert.Equal(1150D, Sum(table, "Debits"))
                 Assert.Equal(1150D, Sum(table, "Credits"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub DepartmentTrialBalanceSplitsTheDepartmentFromTheRest()
+            CreatePostedSampleCompany("INSERT INTO tblDepartments (intDept, strDesc, bitInactive) VALUES (1000, 'Shop', 0)")
+            mSystemVariables.PL_DepartmentsEnabled = True
+            Try
+                Post("DEP1", "Shop rent", 1000, "6000", 200D, False, "1000", 200D, True)
+            Finally
+                mSystemVariables.PL_DepartmentsEnabled = False
+            End Try
+            Using frm As New frmRptTrialBalDept
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptTrialBalDeptSet)(frm,
+                    Sub(setup)
+                        setup.lvwDepartment.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "1000").Selected = True
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arTrialBalDept)(frm, "aReport").DsTrialBalDept1.tblTrialBal
+                Assert.Equal({"1000|0.00|200.00|750.00|0.00|550.00|0.00", "2400|0.00|0.00|0.00|150.00|0.00|150.00", "4000|0.00|0.00|0.00|1000.00|0.00|1000.00", "6000|200.00|0.00|400.00|0.00|600.00|0.00"},
+                             Rows(table, "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "AcctNumber", "Debits", "Credits", "DebitsNoDept", "CreditsNoDept", "DebitsTotal", "CreditsTotal").Where(Function(r) Not r.EndsWith("|0.00|0.00|0.00|0.00|0.00|0.00")).ToArray())
+                Assert.Equal(LedgerBalance("1000"), CDec(table.Select("AcctNumber = '1000'")(0)("DebitsTotal")))
             End Using
         End Sub
 
