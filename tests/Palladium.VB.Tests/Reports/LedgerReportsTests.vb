@@ -2,8 +2,9 @@
 ' balance sheet, general ledger, cash book, taxes), each run from its setup in its viewer on the
 ' sample company (CreateDB and InstallCompany) with two journals posted through clGLEntry.uCommit:
 ' a cash sale (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
-' The report's totals agree with the ledger's. The departmental trial balance (frmRptTrialBalDept, which
-' opens its setup itself) splits a third journal, posted in department 1000, from the rest.
+' The report's totals agree with the ledger's. The departmental trial balance and income statement
+' (frmRptTrialBalDept, frmRptIncomeDept: each opens its setup itself) take a third journal, posted in
+' department 1000, apart from the rest.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -162,7 +163,7 @@ Namespace Reports
         End Sub
 
         <Fact>
-        Public Sub DepartmentTrialBalanceSplitsTheDepartmentFromTheRest()
+        Public Sub DepartmentReportsSplitTheDepartmentFromTheRest()
             CreatePostedSampleCompany("INSERT INTO tblDepartments (intDept, strDesc, bitInactive) VALUES (1000, 'Shop', 0)")
             mSystemVariables.PL_DepartmentsEnabled = True
             Try
@@ -179,6 +180,15 @@ Namespace Reports
                 Assert.Equal({"1000|0.00|200.00|750.00|0.00|550.00|0.00", "2400|0.00|0.00|0.00|150.00|0.00|150.00", "4000|0.00|0.00|0.00|1000.00|0.00|1000.00", "6000|200.00|0.00|400.00|0.00|600.00|0.00"},
                              Rows(table, "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "AcctNumber", "Debits", "Credits", "DebitsNoDept", "CreditsNoDept", "DebitsTotal", "CreditsTotal").Where(Function(r) Not r.EndsWith("|0.00|0.00|0.00|0.00|0.00|0.00")).ToArray())
                 Assert.Equal(LedgerBalance("1000"), CDec(table.Select("AcctNumber = '1000'")(0)("DebitsTotal")))
+            End Using
+            Using frm As New frmRptIncomeDept
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptIncomeDeptSet)(frm,
+                    Sub(setup)
+                        setup.dtpFinish.Value = #6/30/2026#
+                        setup.lvwDepartment.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "1000").Selected = True
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arIncomeDept)(frm, "aReport").DsBalSheet1.tblBalSheet
+                Assert.Equal({"6000|200.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
             End Using
         End Sub
 
