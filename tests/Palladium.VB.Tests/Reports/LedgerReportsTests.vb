@@ -4,7 +4,8 @@
 ' a cash sale (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
 ' The report's totals agree with the ledger's. The departmental trial balance and income statement
 ' (frmRptTrialBalDept, frmRptIncomeDept: each opens its setup itself) take a third journal, posted in
-' department 1000, apart from the rest.
+' department 1000, apart from the rest; the comparative balance sheet (frmRptBalSheetComp) shows each
+' column as at its own date.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -189,6 +190,21 @@ Namespace Reports
                     End Sub))
                 Dim table As DataTable = ReportSetupRun.Field(Of arIncomeDept)(frm, "aReport").DsBalSheet1.tblBalSheet
                 Assert.Equal({"6000|200.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ComparativeBalanceSheetShowsEachColumnAsAtItsDate()
+            CreatePostedSampleCompany()
+            Using frm As New frmRptBalSheetComp
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptBalSheetCompSetup)(frm,
+                    Sub(setup)
+                        setup.optCurrentYear2.Checked = True
+                        setup.dtpAsAt1.Value = #6/30/2026#
+                        setup.dtpAsAt2.Value = #6/1/2026#
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arBalSheetComp)(frm, "aReport").DsBalSheetComp1.Tables(0)
+                Assert.Equal({"1000|750.00|0.00", "2400|150.00|0.00", "3100|600.00|0.00"}, Rows(table, "{0}|{1:0.00}|{2:0.00}", "GLNumber", "Balance", "BalancePer2").Where(Function(r) Not r.EndsWith("|0.00|0.00")).ToArray())
             End Using
         End Sub
 
