@@ -37,7 +37,7 @@ Partial Class arGLTransactions
         Me.GroupHeaderSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupHeader()
         Me.GroupNameJournal1 = New GrapeCity.ActiveReports.SectionReportModel.TextBox()
         Me.GroupFooterSection1 = New GrapeCity.ActiveReports.SectionReportModel.GroupFooter()
-        Me.DsJournalEnt1 = New NorreLio.PalladiumEnterprise.dsJournalEnt()
+        Me.DsJournalEnt1 = New Global.Palladium.Reports.dsJournalEnt()
         Me.CoName = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.AsAt = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
         Me.DecimalPlaces = New GrapeCity.ActiveReports.SectionReportModel.Parameter()
@@ -439,7 +439,7 @@ Partial Class arGLTransactions
     Private WithEvents GroupHeaderSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupHeader
     Private WithEvents GroupNameJournal1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents GroupFooterSection1 As GrapeCity.ActiveReports.SectionReportModel.GroupFooter
-    Friend WithEvents DsJournalEnt1 As NorreLio.PalladiumEnterprise.dsJournalEnt
+    Friend WithEvents DsJournalEnt1 As Global.Palladium.Reports.dsJournalEnt
     Friend WithEvents CoName As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Friend WithEvents AsAt As GrapeCity.ActiveReports.SectionReportModel.Parameter
     Private WithEvents ReportInfo1 As GrapeCity.ActiveReports.SectionReportModel.ReportInfo
