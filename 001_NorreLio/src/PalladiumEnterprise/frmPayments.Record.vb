@@ -157,7 +157,18 @@ Partial Public Class frmPayments
                 Dim decOwingF As Decimal = If(blnForeign, CDec(flxPayments(intRow, 7)), 0D)
                 If CDec(flxPayments(intRow, 11)) <> 0 Then AddMovement(CLng(flxPayments(intRow, 12)), PL_VendTransType.Payments, CDec(flxPayments(intRow, 11)), decOwing, decOwingF)
                 If CDec(flxPayments(intRow, 10)) <> 0 Then AddMovement(CLng(flxPayments(intRow, 12)), 3, CDec(flxPayments(intRow, 10)), decOwing, decOwingF)
+                ' The approval line the row was converted from (its UserData) is paid, so it leaves the approvals still open.
+                If flxPayments.Rows(intRow).UserData IsNot Nothing Then
+                    cmd = New SqlCommand("UPDATE tblVendPayApprovalDT SET bitPaid = 1 WHERE lngVendPayApprovalLineID = @SQLineID", cn, sqrec)
+                    cmd.Parameters.AddWithValue("@SQLineID", CLng(flxPayments.Rows(intRow).UserData))
+                    cmd.ExecuteNonQuery()
+                End If
             Next
+            If lngPaymentApprovalDepositIDLoaded > 0 Then
+                cmd = New SqlCommand("UPDATE tblVendPayApproval SET bitPrepaymentUsed = 1 WHERE lngVendPayApprovalID = @SQApprovalID", cn, sqrec)
+                cmd.Parameters.AddWithValue("@SQApprovalID", lngPaymentApprovalDepositIDLoaded)
+                cmd.ExecuteNonQuery()
+            End If
 
             If nudPrePayment.Value <> 0 Then
                 cmd = New SqlCommand("SELECT ISNULL(MAX(lngVendTrID), 0) + 1 FROM tblVendTrans", cn, sqrec)

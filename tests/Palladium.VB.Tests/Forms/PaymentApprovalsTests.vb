@@ -79,13 +79,28 @@ Namespace Forms
                             Return True
                         End Function)
                     Assert.Equal("Acme Supplies|SUP-77|200.00", pay.txtVendNumber.Text & "|" & CStr(pay.flxPayments(1, 0)) & "|" & CDec(pay.flxPayments(1, 11)).ToString("0.00"))
+
+                    ' Recorded, the approval is paid and the next conversion no longer lists it.
+                    pay.nudPayAmt.Value = 200
+                    DialogPlay.Play(Sub() pay.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.False(pay.btnRecord.Enabled)
+                    Dim intListed As Integer = -1
+                    DialogPlay.Play(Sub() pay.btnConvert.PerformClick(),
+                        Function(dlg)
+                            Dim picker = TryCast(dlg, frmPaymentApprovalPicker)
+                            If picker Is Nothing Then Return False
+                            intListed = picker.lvwPicker.Items.Count
+                            picker.Cancel_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Equal(0, intListed)
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
 
-            ' The approval and its line on the invoice's transaction line, still unpaid.
+            ' The approval and its line on the invoice's transaction line, paid.
             Assert.Equal("Acme Supplies|200.0000|0", Scalar(strCompany, "SELECT strVendName + '|' + CAST(decTotal AS varchar) + '|' + CAST(bitIsForeign AS varchar) FROM tblVendPayApproval"))
-            Assert.Equal("1|PI-000000001|200.0000|0", Scalar(strCompany, "SELECT CAST(lngID AS varchar) + '|' + strInvPDocID + '|' + CAST(decAmount AS varchar) + '|' + CAST(bitPaid AS varchar) FROM tblVendPayApprovalDT"))
+            Assert.Equal("1|PI-000000001|200.0000|1", Scalar(strCompany, "SELECT CAST(lngID AS varchar) + '|' + strInvPDocID + '|' + CAST(decAmount AS varchar) + '|' + CAST(bitPaid AS varchar) FROM tblVendPayApprovalDT"))
         End Sub
 
     End Class
