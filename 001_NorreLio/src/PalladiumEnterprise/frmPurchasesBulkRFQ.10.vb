@@ -130,11 +130,11 @@ Partial Public Class frmPurchasesBulkRFQ
 
     Private Sub Panel_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragDrop, Panel2.DragDrop
         ' Uses the same ID as the file browser, so dropped files join the same attachment set.
-        FileDragDrop(sender, e, strTempGuid, btnFiles)
+        clCommonFunctions.FileDragDrop(sender, e, strTempGuid, btnFiles)
     End Sub
 
     Private Sub Panel_DragEnter(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Panel1.DragEnter, Panel2.DragEnter
-        FileDragEnter(sender, e)
+        clCommonFunctions.FileDragEnter(sender, e)
     End Sub
 
 

@@ -393,9 +393,9 @@ Partial Public Class frmPurchasesBulkRFQ
     Private Function GetAttachedFiles() As List(Of String)
         Dim retList As New List(Of String)
 
-        Dim clFileIcons As New Controls.FileIcons(mSysVariables.PL_CurrentConnectionString, txtDocNumber.Text, mSystemVariables.PL_oCurrentUser.UserName)
+        Dim clFileIcons As New Global.Palladium.Controls.FileIcons(mSysVariables.PL_CurrentConnectionString, txtDocNumber.Text, mSystemVariables.PL_oCurrentUser.UserName)
 
-        Dim varSearchDoc As New Controls.Document
+        Dim varSearchDoc As New Global.Palladium.Controls.Document
         varSearchDoc.strDocumentNumber = txtDocNumber.Text
         Dim files As List(Of Document) = clFileIcons.Documents_Search(varSearchDoc)
 

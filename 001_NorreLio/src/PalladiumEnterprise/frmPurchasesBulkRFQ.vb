@@ -99,6 +99,14 @@ Partial Public Class frmPurchasesBulkRFQ
     ''' </summary>
     Friend DimensionsList As New List(Of LineDimensionProfile)
 
+    ''' <summary>The columns of flxRequiredItems the code reads by name.</summary>
+    Private Enum eRequiredItems
+        PartNumber = 1
+        Quantity = 3
+        DimensionProfile = 7
+        DimensionGuid = 8
+    End Enum
+
     ''' <summary>
     ''' InitializeComponent must run first. Every WithEvents control below is Nothing until it is
     ''' created there, so any code added to this constructor that touches a control has to come

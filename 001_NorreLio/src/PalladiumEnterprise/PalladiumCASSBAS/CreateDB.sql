@@ -7284,45 +7284,47 @@ CREATE TABLE [dbo].[tblOrderDocQDTPrj] (
 GO
 
 CREATE TABLE [dbo].[tblOrderDocRFQ] (
-    [dteJournalDate] datetime NULL,
     [strOrdRFQDocID] nvarchar(100) NULL,
-    [strReference] nvarchar(100) NULL,
-    [bitCleared] bit NULL DEFAULT 0,
     [dteSystemDate] datetime NULL,
-    [strUserName] nvarchar(255) NULL,
-    [bitPrinted] bit NULL DEFAULT 0,
-    [bitEmailed] bit NULL DEFAULT 0,
+    [dteJournalDate] datetime NULL,
     [dteRequired] datetime NULL,
+    [strUserName] nvarchar(255) NULL,
     [strShipTo] nvarchar(max) NULL,
     [strNotes] nvarchar(max) NULL,
+    [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
+    [bitCleared] bit NULL DEFAULT 0,
     [intDept] int NULL,
-    [strAddInfo] nvarchar(max) NULL
+    [strAddInfo] nvarchar(max) NULL,
+    [strReference] nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblOrderDocRFQDT] (
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
     [strPartNumber] nvarchar(100) NULL,
     [strPartDesc] nvarchar(255) NULL,
-    [strOrdRFQDocID] nvarchar(100) NULL,
-    [bitApproved] bit NULL DEFAULT 0,
+    [decQty] decimal(19,4) NULL DEFAULT 0,
+    [intType] tinyint NULL,
     [strVendName] nvarchar(255) NULL,
+    [bitApproved] bit NULL DEFAULT 0,
     [strCurrency] nvarchar(100) NULL,
     [decLinePriceEa] decimal(19,4) NULL DEFAULT 0,
     [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
     [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
     [decLineTotAmt] decimal(19,4) NULL DEFAULT 0,
-    [intLineNo] int NULL,
-    [decQty] decimal(19,4) NULL DEFAULT 0,
-    [intType] tinyint NULL,
     [strPartExtendedDesc] nvarchar(max) NULL
 )
 GO
 
 CREATE TABLE [dbo].[tblOrderDocRFQVend] (
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [intLineNo] int NULL,
     [strVendName] nvarchar(255) NULL,
     [strVendDesc] nvarchar(255) NULL,
-    [strOrdRFQDocID] nvarchar(100) NULL,
-    [strCurrency] nvarchar(100) NULL
+    [strCurrency] nvarchar(100) NULL,
+    [strEmail] nvarchar(255) NULL
 )
 GO
 
