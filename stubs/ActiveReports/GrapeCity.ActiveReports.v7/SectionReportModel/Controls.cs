@@ -59,7 +59,7 @@ namespace GrapeCity.ActiveReports.SectionReportModel
         public virtual string Text
         {
             get => _text;
-            set { _text = value ?? ""; _value = value; }
+            set { _text = value ?? ""; }
         }
 
         public virtual object Value
