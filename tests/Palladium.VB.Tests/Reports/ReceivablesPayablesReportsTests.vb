@@ -54,14 +54,14 @@ Namespace Reports
             mSysVariables.dteSessionDate = #6/15/2026#
         End Sub
 
-        ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, its viewer opens).</summary>
-        Friend Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup)) As TViewer
+        ''' <summary>Opens the panel's report item as the landing page does (the item names the setup, its viewer opens); a run the program stops shows the expected error.</summary>
+        Friend Shared Function OpenReport(Of TViewer As Form, TSetup As Form)(ByVal panel As Form, ByVal strItem As String, ByVal choose As Action(Of TSetup), Optional ByVal strExpected As String = Nothing) As TViewer
             Dim lvw As ListView = DirectCast(panel.Controls.Find("lvwReports", True)(0), ListView)
             Dim strTag As String = CStr(lvw.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text.Contains(strItem)).Tag)
             Assert.StartsWith(GetType(TViewer).Name, strTag)
             Dim viewer As TViewer = DirectCast(Activator.CreateInstance(GetType(TViewer), True), TViewer)
             Dim strError As String = ReportSetupRun.ShowWithSetup(Of TSetup)(viewer, choose)
-            Assert.True(strError Is Nothing, GetType(TViewer).Name & ": " & strError)
+            Assert.True(strError = strExpected, GetType(TViewer).Name & ": " & strError)
             Return viewer
         End Function
 
@@ -110,6 +110,25 @@ Namespace Reports
                         End Sub)
                         Dim rpt = ReportSetupRun.Field(Of arVendorTran)(frm, "aReport")
                         Assert.Equal({"Acme Supplies Invoice 230.00 230.00"}, Rows(rpt.DsCustTran1.Tables("CustomerTransactions"), "{0} {1} {2:0.00} {3:0.00}", "Customername", "Transaction", "Credit", "Balance").Where(Function(s) s.StartsWith("Acme") AndAlso Not s.Contains("Forward")).ToArray())
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub CustomerStatementsRunUpToTheCrystalLoad()
+            CreateSample(server)
+            Using main As New frmMain, ar As New frmMain_AR
+                mSystemVariables.MainForm = main
+                mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+                Try
+                    ' Customer statements, all customers with a balance, open item, preview: the
+                    ' setup lists Blue Bay Traders at its balance, and the run stops at the .rpt.
+                    Using frm = OpenReport(Of frmRptCustStatements, frmRptCustStatementsSetup)(ar, "Statements", Sub(s) Return, "Load report failed."),
+                          setup = ReportSetupRun.Field(Of frmRptCustStatementsSetup)(frm, "OptionsForm")
+                        Assert.Equal({"Blue Bay Traders 265.00"}, setup.lvwNames.SelectedItems.Cast(Of ListViewItem)().Select(Function(i) String.Format("{0} {1:0.00}", i.Text, CDec(i.SubItems(3).Text))).ToArray())
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing

@@ -19,8 +19,8 @@ INSERT INTO tblSMSControl (strCountryTelCode) VALUES ('+27');
 INSERT INTO tblHistoryOn (blnHistoryOn) VALUES (0);
 GO
 
-INSERT INTO tblCoOpts (intGLMode, intSpellMode, intARCreateReturn, intAPCreateReturn, bitCurrencyHasDecimal, intReportTimeout, intReportTimeoutVPN, bitARCompoundedInt, intCashStatus, bitTransFuture, bitSessionFuture, bitSMSAuto)
-VALUES (1, 0, 0, 0, 1, 300, 600, 1, 0, 0, 0, 0);
+INSERT INTO tblCoOpts (intGLMode, intSpellMode, intARCreateReturn, intAPCreateReturn, bitCurrencyHasDecimal, intReportTimeout, intReportTimeoutVPN, bitARCompoundedInt, intCashStatus, bitTransFuture, bitSessionFuture, bitSMSAuto, strEmailFrom, strSMTP, strSMTPUser, strSMTPPwd)
+VALUES (1, 0, 0, 0, 1, 300, 600, 1, 0, 0, 0, 0, '', '', '', '');
 INSERT INTO tblCoOptsN VALUES ('Province', 'Postal', 'Reg No.', 'Cheque', 'Customer', 'Vendor', 'Record', 'Open', 'Vend Inv #', 'Voucher',
     'Book Value', 'Tax Value', 'Depreciation Method 3', 'Depreciation Method 4', 'Depreciation Method 5', 0, 0, 0,
     'Contact', 'Contact2', 'Buyout Cost Edit', 'Unit Cost', 'Building', 'Floor', 'Room',
