@@ -3,7 +3,8 @@
 ' does and run from its setup on the sample company (CreateDB + InstallCompany) with posted
 ' documents: Blue Bay Traders owes 115.00 on a June invoice and 150.00 on an April one (200.00 less
 ' a receipt of 50.00); Acme Supplies is owed 230.00 on a June supplier invoice. The reports' totals
-' agree with the customer's and vendor's balances.
+' agree with the customer's and vendor's balances. Customer statements run up to the Crystal load
+' (no .rpt); pending sales orders show what is still to deliver.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -129,6 +130,29 @@ Namespace Reports
                     Using frm = OpenReport(Of frmRptCustStatements, frmRptCustStatementsSetup)(ar, "Statements", Sub(s) Return, "Load report failed."),
                           setup = ReportSetupRun.Field(Of frmRptCustStatementsSetup)(frm, "OptionsForm")
                         Assert.Equal({"Blue Bay Traders 265.00"}, setup.lvwNames.SelectedItems.Cast(Of ListViewItem)().Select(Function(i) String.Format("{0} {1:0.00}", i.Text, CDec(i.SubItems(3).Text))).ToArray())
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub PendingSalesOrdersShowWhatRemainsOpen()
+            ' SO1: 4 of 4 units still to deliver on line 1 (100.00), 1 of 4 on line 2 (100.00);
+            ' SO2 is cleared and left out.
+            CreateSample(server,
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, decTotal) VALUES " &
+                "('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-02', '2026-06-30', 228), ('SO-000000002', 1, 1, 'Blue Bay Traders', '2026-06-03', '2026-06-30', 50)",
+                "INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, decQty, decQtyRemaining, decLineTotExc, decLineDiscAmt, decLineTaxAmt) VALUES " &
+                "('SO-000000001', 1, 4, 4, 100, 0, 15), ('SO-000000001', 2, 4, 1, 100, 0, 13), ('SO-000000002', 1, 1, 1, 50, 0, 0)")
+            Using main As New frmMain, ar As New frmMain_AR
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = OpenReport(Of frmRptPendingSO, frmRptPendingSOSetup)(ar, "Pending", Sub(s) Return)
+                        Dim rpt = ReportSetupRun.Field(Of arPendingSOSummary)(frm, "aReport")
+                        Assert.Equal({"SO-000000001 228.00 125.00 28.00"}, Rows(rpt.DsPendingSOSummary1.Tables("tblPendingSO"), "{0} {1:0.00} {2:0.00} {3:0.00}", "DocNumber", "Total", "Remain", "Tax"))
+                        Assert.True(frm.Viewer1.Document.Pages.Count > 0)
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
