@@ -19,7 +19,7 @@ Namespace Forms
         End Sub
 
         ''' <summary>The panel as frmMain shows it for the session's user; runs the item tagged strTag as a double-click does.</summary>
-        Private Shared Sub RunItem(ByVal strTag As String, ByVal [step] As Func(Of Form, Boolean))
+        Private Shared Sub RunItem(ByVal strTag As String, ByVal [step] As Func(Of Form, Boolean), Optional ByVal blnExclusive As Boolean = False)
             ' The WPF application frmMain's constructor makes (in a release build), whose window list the items read.
             Dim wpfApp As Type = Type.GetType("System.Windows.Application, PresentationFramework, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35", True)
             Dim blnMade As Boolean = wpfApp.GetProperty("Current").GetValue(Nothing) Is Nothing
@@ -37,6 +37,10 @@ Namespace Forms
             End If
             Using main As New frmMain, panel As New frmMain_Control
                 mSystemVariables.MainForm = main
+                main.blnCompanyIsExclusiveMode = blnExclusive ' as its Exclusive Mode item leaves it
+                For Each frm As frmSplash In Application.OpenForms.OfType(Of frmSplash)().ToArray() ' frmMain's Load, not run here, closes its splash
+                    frm.Close()
+                Next
                 panel.TopLevel = False
                 panel.FormBorderStyle = FormBorderStyle.None
                 panel.Dock = DockStyle.Fill
@@ -94,6 +98,51 @@ Namespace Forms
                     End While
                     Assert.Equal({9D, 1D}, lstBins) ' the default bin takes the difference
                 End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub YearEndClosesTheIncomeAndExpenseAccountsToRetainedEarnings()
+            ' The year 2026 made 1500 in sales less 600 cost of sales: 900 in current earnings.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "UPDATE tblAccounts SET decBalance = CASE intGLNumber WHEN '3000' THEN 10000 WHEN '3100' THEN 900 WHEN '4000' THEN 1500 WHEN '5000' THEN 600 ELSE 0 END",
+                "UPDATE tblCompany SET dteYearStarts = '2026-01-01', dteYearEnds = '2026-12-31', dtePeriodClose = '2026-01-01'")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim dteSaved() As Date = {mSysVariables.dteLYStarted, mSysVariables.dteLYEnded, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, mSysVariables.dteEarliestAllowed, mSysVariables.dteMaximumAllowed}
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteSessionDate = #12/31/2026#
+
+            Dim lstSeen As New List(Of String)
+            Dim answer As Func(Of Form, Boolean) = Nothing
+            answer = Function(dlg)
+                         Dim frm As frmYearEnd = TryCast(dlg, frmYearEnd)
+                         If frm IsNot Nothing Then
+                             lstSeen.Add(frm.dtpCurYearBegan.Value.ToString("yyyy-MM-dd"))
+                             DialogPlay.Play(Sub() frm.OK_Button.PerformClick(), answer) ' it asks again for a year with no journal: Mono fires no tick while this one runs
+                             Return True
+                         End If
+                         If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                         lstSeen.Add(dlg.Text)
+                         dlg.DialogResult = DialogResult.Yes
+                         Return True
+                     End Function
+            Try
+                RunItem("Perform Year End", answer, True)
+                Assert.Equal(#1/1/2027#, mSysVariables.dteCurrentYearBegan)
+            Finally ' the session's year as the tests after it expect it
+                mSysVariables.dteLYStarted = dteSaved(0) : mSysVariables.dteLYEnded = dteSaved(1) : mSysVariables.dteCurrentYearBegan = dteSaved(2)
+                mSysVariables.dteCurrentYearEnds = dteSaved(3) : mSysVariables.dteEarliestAllowed = dteSaved(4) : mSysVariables.dteMaximumAllowed = dteSaved(5)
+            End Try
+            Assert.Equal(3, lstSeen.Count) ' its new year shown; asked about the year with no journal; told it is done
+            Assert.Equal("2027-01-01", lstSeen(0))
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT STRING_AGG(intGLNumber + ':' + CAST(CAST(decBalance AS int) AS varchar) + '/' + CAST(CAST(decOpenBalance AS int) AS varchar) + '/' + CAST(CAST(decLYEndBalance AS int) AS varchar), ' ') WITHIN GROUP (ORDER BY intGLNumber) FROM tblAccounts WHERE intGLNumber IN ('3000', '3100', '4000', '5000')", cn)
+                cn.Open()
+                Assert.Equal("3000:10900/10900/10000 3100:0/0/900 4000:0/0/1500 5000:0/0/600", CStr(cmd.ExecuteScalar()))
+                cmd.CommandText = "SELECT CONVERT(varchar, dteLYStarted, 23) + ' ' + CONVERT(varchar, dteLYEnded, 23) + ' ' + CONVERT(varchar, dteYearStarts, 23) + ' ' + CONVERT(varchar, dteYearEnds, 23) FROM tblCompany"
+                Assert.Equal("2026-01-01 2026-12-31 2027-01-01 2027-12-31", CStr(cmd.ExecuteScalar()))
             End Using
         End Sub
 
