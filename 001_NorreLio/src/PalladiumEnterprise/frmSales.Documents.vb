@@ -474,7 +474,7 @@ Partial Public Class frmSales
                 oTaxLine.InputLineAmount = CDec(flxSales(r, COL_TOT_EXCL))
                 flxSales(r, COL_TAX_LINE) = oTaxLine
             Next
-            blnPosted = True
+            LockDownAfterRecord()
             blnLoaded = True
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)

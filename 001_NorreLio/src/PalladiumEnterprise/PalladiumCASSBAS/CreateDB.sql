@@ -14809,6 +14809,16 @@ RETURN
     SELECT * FROM [dbo].[fnTblInvLocations](NULL)
 GO
 
+-- The account set an item is kept under at a location (tblInvExt; 001 clInvEntry reads the
+-- accounts of delivery advice and journal lines through it).
+CREATE FUNCTION [dbo].[fnAcctSetLocation] (@PartNumber nvarchar(100), @LocName nvarchar(255))
+RETURNS nvarchar(100)
+AS
+BEGIN
+    RETURN (SELECT TOP 1 [strAcctSet] FROM [dbo].[tblInvExt] WHERE [strPartNumber] = @PartNumber AND [strLocName] = @LocName);
+END
+GO
+
 -- A bin can be deleted when no item holds stock in it and no document line names it.
 CREATE PROCEDURE [dbo].[prCheckBinForDelete]
     @SQlngBinId bigint
