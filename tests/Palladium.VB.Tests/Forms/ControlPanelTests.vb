@@ -41,6 +41,11 @@ Namespace Forms
                 For Each frm As frmSplash In Application.OpenForms.OfType(Of frmSplash)().ToArray() ' frmMain's Load, not run here, closes its splash
                     frm.Close()
                 Next
+                If blnExclusive Then ' year end wants no other windows: those an earlier test in this run left open are closed, as the refusal asks the user to
+                    For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not f.Name.StartsWith("frmMain")).ToArray()
+                        frm.Dispose()
+                    Next
+                End If
                 panel.TopLevel = False
                 panel.FormBorderStyle = FormBorderStyle.None
                 panel.Dock = DockStyle.Fill
