@@ -9,60 +9,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class winPurchaseReorder
     Inherits System.Windows.Window
 
-    Private txtVendor As System.Windows.Controls.TextBox
-
-    ''' <summary>
-    ''' This holds the currency code used to format amounts for the current vendor.
-    ''' </summary>
-    Private strVendCurrencyCode As String
-
-    ''' <summary>
-    ''' Indicates if document is saved as posted.
-    ''' </summary>
-    Friend blnPosted As Boolean
-
-    ''' <summary>
-    ''' Stores default location of selected customer.
-    ''' </summary>
-    ''' <remarks>Set when customer is selected.</remarks>
-    Private strVendorLocation As String
-
-
-    ''' <summary>
-    ''' When set, the window closes without the discard prompt.
-    ''' </summary>
-    Private blnClose As Boolean
-    ''' <summary>
-    ''' When set, ClearForm refreshes without prompting and Closing skips the discard prompt. New
-    ''' resets it.
-    ''' </summary>
-    Private closeflag As Boolean
-
-    Private ItemsSource As System.Data.DataTable
-    Public blnFromProcessJob As Boolean
-    Public DocNumberPJ As String
-
-    Friend WithEvents rdbLocation As System.Windows.Controls.RadioButton
-    Friend WithEvents cmbLocation1 As System.Windows.Controls.ComboBox
-    Friend WithEvents txtStatsAccBalance As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsOpenOrders As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsOpenQuotes As System.Windows.Controls.TextBox
-    Friend WithEvents txtStatsCreditAvailable As System.Windows.Controls.TextBox
-    Friend WithEvents btnStatsAccBalance As System.Windows.Controls.Button
-    Friend WithEvents btnStatsOpenOrders As System.Windows.Controls.Button
-    Friend WithEvents btnStatsOpenQuotes As System.Windows.Controls.Button
-    Friend WithEvents btnStatsCreditAvailable As System.Windows.Controls.Button
-    Friend WithEvents btnPurchaseHistory As System.Windows.Controls.Button
-    Friend WithEvents btnViewImages As System.Windows.Controls.Button
-    Friend WithEvents btnInvEnquiries As System.Windows.Controls.Button
-    Friend WithEvents dgDetails As DevExpress.Xpf.Grid.GridControl
-    Friend WithEvents intType As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents tableView1 As DevExpress.Xpf.Grid.TableView
-    Friend WithEvents lblWHInfo As System.Windows.Controls.Label
-    Friend WithEvents numLastInvioceCost As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents numAverageCost As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents numStandardCost As DevExpress.Xpf.Editors.SpinEdit
-
 
 #Region "Stats"
 

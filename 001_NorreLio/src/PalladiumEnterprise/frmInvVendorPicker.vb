@@ -3,20 +3,21 @@ Imports System.Data.SqlClient
 Namespace NorreLio.PalladiumEnterprise
 ''' <summary>
 ''' Picks one of an item's vendors (tblInvVend, the preferred vendor first). Callers set
-''' strPartNumber before showing it and read strInvVendNumberPicked and decInvVendPrice (the
-''' vendor's price for the item) after OK.
+''' strPartNumber before showing it and read strInvVendNumberPicked, decInvVendPrice (the
+''' vendor's price for the item) and decInvVendDisc (its discount percent) after OK.
 ''' </summary>
 Public Class frmInvVendorPicker
 
     Public strPartNumber As String = ""
     Public strInvVendNumberPicked As String = ""
     Public decInvVendPrice As Decimal = 0
+    Public decInvVendDisc As Decimal = 0
 
     Private Sub frmInvVendorPicker_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         lblPart.Text = strPartNumber
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
-            Dim cmd As New SqlCommand("SELECT strVendName, ISNULL(strItemCode,''), ISNULL(strItemDesc,''), ISNULL(decPrice,0), ISNULL(bitPreferred,0) FROM tblInvVend " &
+            Dim cmd As New SqlCommand("SELECT strVendName, ISNULL(strItemCode,''), ISNULL(strItemDesc,''), ISNULL(decPrice,0), ISNULL(bitPreferred,0), ISNULL(decDiscPerc,0) FROM tblInvVend " &
                                       "WHERE strPartNumber = @SQPartNumber ORDER BY ISNULL(bitPreferred,0) DESC, strVendName", cn)
             cmd.Parameters.AddWithValue("@SQPartNumber", If(strPartNumber, ""))
             lvwVendors.BeginUpdate()
@@ -28,7 +29,7 @@ Public Class frmInvVendorPicker
                         .SubItems.Add(CStr(rdr(2)))
                         .SubItems.Add(CDec(rdr(3)).ToString("#,##0.00"))
                         .SubItems.Add(If(CBool(rdr(4)), "Yes", ""))
-                        .Tag = CDec(rdr(3))
+                        .Tag = New Decimal() {CDec(rdr(3)), CDec(rdr(5))}
                     End With
                 End While
             End Using
@@ -55,7 +56,9 @@ Public Class frmInvVendorPicker
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         strInvVendNumberPicked = lvwVendors.SelectedItems(0).Text
-        decInvVendPrice = CDec(lvwVendors.SelectedItems(0).Tag)
+        Dim decPriceDisc() As Decimal = CType(lvwVendors.SelectedItems(0).Tag, Decimal())
+        decInvVendPrice = decPriceDisc(0)
+        decInvVendDisc = decPriceDisc(1)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

@@ -193,7 +193,7 @@ Partial Public Class winPurchaseReorder
                             ' list.
                             For Each row As DataRow In ItemsSource.Rows
                                 If IsDBNull(row("strVendName")) = False Then
-                                    If filterVendorsWindow._purchaseReorderFilterVendorsViewModel.VendorData.Any(Function(x) x.strVendName = row("strVendName")) Then
+                                    If filterVendorsWindow._purchaseReorderFilterVendorsViewModel.VendorData.Any(Function(x) x.VendorName = row("strVendName")) Then
                                         DeletedCostAdjustedTable.Rows.Add(row.ItemArray)
                                     End If
 
@@ -210,7 +210,7 @@ Partial Public Class winPurchaseReorder
                                 daTemp.Fill(dtTemp)
                                 daTemp.Dispose()
                                 For Each rowNow As DataRow In dtTemp.Rows
-                                    If filterVendorsWindow._purchaseReorderFilterVendorsViewModel.VendorData.Any(Function(x) x.strVendName = rowNow("strVendName")) Then
+                                    If filterVendorsWindow._purchaseReorderFilterVendorsViewModel.VendorData.Any(Function(x) x.VendorName = rowNow("strVendName")) Then
                                         If DeletedCostAdjustedTable.Rows.OfType(Of DataRow)().Any(Function(x) x("strPartNumber") = row("strPartNumber")) = False Then
                                             DeletedCostAdjustedTable.Rows.Add(row.ItemArray)
                                         End If
