@@ -137,7 +137,7 @@ Partial Public Class winPurchaseReorder
         End If
 
     End Function
-    Private Sub btnAddAttache_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles btnAddAttache.Click
+    Private Sub btnAddAttache_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles btnAddAttache.Click, mnuAttachFile.Click, mnuViewAttachedItems.Click
         Try
             Dim Window As New frmFileBrowser() With {
                 .TransactionType = frmFileBrowser.eTransactionTypes.APPurchaseReOrder,
