@@ -12,7 +12,7 @@ Public Class dsCustStatements
 
     Public ReadOnly tblCustomerStat As System.Data.DataTable
     Public ReadOnly tblPeriodAmt As System.Data.DataTable
-    Public ReadOnly tblCustomers As New StatementRowsTable("tblCustomers")
+    Public ReadOnly tblCustomers As New StatementCustomersTable
     Public ReadOnly tblCompany As New StatementRowsTable("tblCompany")
 
     Public Sub New()

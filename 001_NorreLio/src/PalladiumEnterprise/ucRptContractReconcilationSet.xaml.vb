@@ -157,7 +157,7 @@ Public Class ucRptContractReconcilationSet
                         If Not drCustomers.IsDBNull(8) Then
 
 
-                            Dim dt As Data.DataRow = dsConBill.tblContractReconcilation1.Rows.Add
+                            Dim dt As DataRow = dsConBill.tblContractReconcilation1.Rows.Add
 
                             dt(0) = CType(drCustomers(0), String)
                             dt(1) = CType(drCustomers(1), String)
@@ -311,7 +311,7 @@ Public Class ucRptContractReconcilationSet
 
                 If Group Then
 
-                    Dim drRow As Data.DataRow = dsConBill.tblContractReconcilation1.Rows(dsConBill.tblContractReconcilation1.Rows.Count - 1)
+                    Dim drRow As DataRow = dsConBill.tblContractReconcilation1.Rows(dsConBill.tblContractReconcilation1.Rows.Count - 1)
 
                     If CType(drRow(8), Integer) = 0 Then
 
