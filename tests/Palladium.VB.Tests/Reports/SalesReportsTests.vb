@@ -23,7 +23,9 @@ Namespace Reports
         End Sub
 
         Private Sub CreateSales(ParamArray strExtraSql() As String)
+            ' The setups list only customers of a category open to the user, as the customer form files them.
             Dim batches As New List(Of String) From {
+                "UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
                 "INSERT INTO tblSalesPersons (strSalesName, bitInactive, bitIsWorkshopTechnician) VALUES ('Anna', 0, 0), ('Ben', 0, 0)",
                 "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, bitHistoryTrans, strSalesName, decDiscAmt, strCNReasonCode) VALUES " &
                 "('INV-000000011', 11, '2026-06-05', '2026-06-05', 'Administrator', 'Blue Bay Traders', 'PO 501', 150, 22.5, 172.5, 0, 'Anna', 0, NULL), " &
@@ -74,6 +76,100 @@ Namespace Reports
                         Assert.Equal({"Blue Bay Traders Blue Bay Traders GADGET 1 2.00 45.00 90.00", "Blue Bay Traders Blue Bay Traders WIDGET 2 2.00 20.00 40.00", "Cash Customer Cash Customer WIDGET 1 1.00 20.00 20.00"},
                                      Rows(rpt.DsCustSalesSummary1.Tables("tblCustSales"), "{0} {1} {2} {3:0.00} {4:0.00} {5:0.00}", "Name", "PartNumber", "NumTrans", "Qty", "UnitCost", "TotalCost"))
                         Assert.True(frm.Viewer1.Document.Pages.Count > 0)
+                    End Using
+                    ' Sales person sales, both sales persons, all items: Anna's widgets net the credit.
+                    Using frm = Run(Of frmRptPersonsSales, frmRptPersonsSalesSetup)(
+                        Sub(s)
+                            June(s.dtpStart, s.dtpFinish)
+                            s.optAll.Checked = True
+                            For Each i As ListViewItem In s.lvwItems.Items.Cast(Of ListViewItem)().Concat(s.lvwNames.Items.Cast(Of ListViewItem)())
+                                i.Selected = True
+                            Next
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arPersonsSalesSum)(frm, "aReport")
+                        Assert.Equal({"Anna GADGET 1 2.00 45.00 90.00", "Anna WIDGET 2 2.00 20.00 40.00", "Ben WIDGET 1 1.00 20.00 20.00"},
+                                     Rows(rpt.DsCustSalesSummary1.Tables("tblCustSales"), "{0} {1} {2} {3:0.00} {4:0.00} {5:0.00}", "Name", "PartNumber", "NumTrans", "Qty", "UnitCost", "TotalCost"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub InvoiceTotalsAndGrossProfitAgreeWithTheInvoices()
+            CreateSales()
+            Using main As New frmMain, summary As New frmMain_Summary
+                mSystemVariables.MainForm = main
+                Try
+                    ' Sales summary from the Summary panel, all customers in June: each invoice and
+                    ' credit note with its amounts before and after tax.
+                    Using frm = ReceivablesPayablesReportsTests.OpenReport(Of frmRptSalesSummary, frmRptSalesSummarySetup)(summary, "Sales Summary",
+                        Sub(s)
+                            June(s.dtpStart, s.dtpFinish)
+                            s.optAll.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arSalesSummary)(frm, "aReport")
+                        Assert.Equal({"INV-000000011 150.00 22.50 172.50", "INV-000000012 20.00 3.00 23.00", "CN-000000001 -20.00 -3.00 -23.00"},
+                                     Rows(rpt.DsSalesSummary1.Tables("tblSalesSummary"), "{0} {1:0.00} {2:0.00} {3:0.00}", "Document", "Excl", "Tax", "Incl"))
+                    End Using
+                    ' Gross profit per invoice: revenue and cost of sales of each document.
+                    Using frm = Run(Of frmRptGPbyInv, frmRptGPbyInvSetup)(
+                        Sub(s)
+                            June(s.dtpStart, s.dtpFinish)
+                            s.optAll.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arInvoiceGPSum)(frm, "aReport")
+                        Assert.Equal({"CN-000000001 -20.00 -10.00", "INV-000000011 150.00 80.00", "INV-000000012 20.00 10.00"},
+                                     Rows(rpt.DsInvoiceGPSum1.Tables("tblCOGS"), "{0} {1:0.00} {2:0.00}", "Document", "Revenue", "Cost"))
+                    End Using
+                    ' Sales person performance, by document: Anna's sales net of her credit note,
+                    ' gross profit 60.00 on revenue of 130.00 (a margin of 46.15 %).
+                    Using frm = Run(Of frmRptPersonsPerf, frmRptPersonsPerfSetup)(
+                        Sub(s)
+                            June(s.dtpStart, s.dtpFinish)
+                            For Each i As ListViewItem In s.lvwNames.Items
+                                i.Selected = True
+                            Next
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arPersonsPerfSum)(frm, "aReport")
+                        Assert.Equal({"Anna 149.50 130.00 70.00 60.00 46.15", "Ben 23.00 20.00 10.00 10.00 50.00"},
+                                     Rows(rpt.DsPersonsPerfSum1.Tables("tblPersons"), "{0} {1:0.00} {2:0.00} {3:0.00} {4:0.00} {5:0.00}", "SalesPerson", "TotalSales", "Revenue", "COGS", "GP", "Margin"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub LostAndCancelledOrdersShowWhatWasStillOpen()
+            ' SO-000000021 was closed with 4 of its 10 widgets undelivered (115.00 with tax), for
+            ' the reason PRICE: 46.00 was lost.
+            CreateSales(
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, strUserName, dteSystemDate, dteJournalDate, dteRequired, decTotal, strSOReasonCode) VALUES " &
+                "('SO-000000021', 1, 1, 'Blue Bay Traders', 'Administrator', '2026-06-03', '2026-06-02', '2026-06-30', 115, 'PRICE')",
+                "INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, decQty, decQtyRemaining, decLineTotExc, decLineDiscAmt, decLineTaxAmt) VALUES ('SO-000000021', 1, 'WIDGET', 10, 4, 100, 0, 15)")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = Run(Of frmRptClosedSO, frmRptClosedSOSet)(
+                        Sub(s)
+                            For Each i As ListViewItem In s.lvwNames.Items
+                                i.Selected = True
+                            Next
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arClosedSOSum)(frm, "aReport")
+                        Assert.Equal({"Blue Bay Traders Blue Bay Traders SO-000000021 115.00 46.00"}, Rows(rpt.DsClosedSOSum1.Tables("tblClosedSO"), "{0} {1} {2:0.00} {3:0.00}", "Name", "DocNumber", "Total", "Remain"))
+                    End Using
+                    Using frm = Run(Of frmRptCancelledSalesDocuments, frmRptCancelledSalesDocumentsSet)(
+                        Sub(s)
+                            s.optAllCustomers.Checked = True
+                            s.optAllUsers.Checked = True
+                            s.optGroupCust.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCancelledSalesDocumentsSum)(frm, "aReport")
+                        Assert.Equal({"Blue Bay Traders - Blue Bay Traders SO-000000021 46.00 PRICE"}, Rows(rpt.DsClosedSOSum1.Tables("tblClosedSO"), "{0} {1} {2:0.00} {3}", "Name", "DocNumber", "Remain", "strSOReasonCode"))
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
