@@ -177,6 +177,51 @@ Namespace Reports
             End Using
         End Sub
 
+        <Fact>
+        Public Sub OpenQuotesCreditNotesAndAccrualsListTheirDocuments()
+            ' QU-000000031, Anna's open quote to Blue Bay Traders (100.00 + 15.00 tax), and
+            ' DA-000000001, a delivery of 3 widgets (60.00) on SO-000000022 of which 2 are not yet
+            ' invoiced: 40.00 is accrued.
+            CreateSales(
+                "INSERT INTO tblCreditNoteReasons (strCNReasonCode, strCNReasonDesc, bitInactive) VALUES ('DAMAGED', 'Damaged in transit', 0)",
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, strReference, dteJournalDate, bitIsForeign, decSubTotal, decVAT, decTotal, decSubTotalF, decVATF, decTotalF, strCurrency, strSalesName) VALUES " &
+                "('QU-000000031', 2, 0, 'Blue Bay Traders', 'Tender 9', '2026-06-04', 0, 100, 15, 115, 0, 0, 0, 'ZAR', 'Anna')",
+                "INSERT INTO tblOrderDocDA (strOrdDADocID, strCustName, dteJournalDate, strOrdDocID, strReference, bitCleared) VALUES ('DA-000000001', 'Blue Bay Traders', '2026-06-08', 'SO-000000022', 'Truck 4', 0)",
+                "INSERT INTO tblOrderDocDADT (strOrdDADocID, intLineNo, strPartNumber, strPartDesc, strLocation, decStockDAQtyRemain, decStockQtyRemain, strStockUnit, decLineTotExc, decPriceEaExc) VALUES ('DA-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 2, 3, 'Each', 60, 20)")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = Run(Of frmRptOpenQU, frmRptOpenQUSet)(
+                        Sub(s)
+                            For Each i As ListViewItem In s.lvwNames.Items
+                                i.Selected = True
+                            Next
+                            For Each i As ListViewItem In s.lvwSalesPersons.Items
+                                i.Selected = True
+                            Next
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arOpenQU)(frm, "aReport")
+                        Assert.Equal({"QU-000000031 Anna 100.00 15.00 115.00"}, Rows(rpt.DsOpenQU1.Tables("tblOpenQuotes"), "{0} {1} {2} {3} {4}", "strOrdDocID", "strSalesName", "decSubTotal", "decVAT", "decTotal"))
+                    End Using
+                    Using frm = Run(Of frmRptCreditNoteReason, frmRptCreditNoteReasonSetup)(
+                        Sub(s)
+                            June(s.dtpStart, s.dtpFinish)
+                            s.optAllRC.Checked = True
+                            s.optAllCS.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCreditNoteReasons)(frm, "aReport")
+                        Assert.Equal({"CN-000000001 DAMAGED Anna -23.00"}, Rows(rpt.DsCreditNoteReasons1.Tables("tblInvoiceDoc"), "{0} {1} {2} {3:0.00}", "strInvDocID", "strCNReasonCode", "strSalesName", "decTotal"))
+                    End Using
+                    Using frm = Run(Of frmRptCustomerAccrual, frmRptCustomerAccrualSetup)(Sub(s) s.optByCustomer.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arCustomerAccrualByCustomer)(frm, "aReport")
+                        Assert.Equal({"DA-000000001 SO-000000022 WIDGET 2.00 40.00"}, Rows(rpt.DsCustomerAccrual1.Tables("tblCustomerAccrual"), "{0} {1} {2} {3:0.00} {4:0.00}", "DocNumber", "SONumber", "InvNumber", "Qty", "LineAmount"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
