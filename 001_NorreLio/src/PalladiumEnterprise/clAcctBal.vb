@@ -175,6 +175,11 @@ End Class
 Class clAcctLegend
     Inherits CollectionBase
 
+    ''' <summary>The account type an account number is checked against (tblAccountType.intAcctTypeID).</summary>
+    Public Enum enumAccountLegendType
+        lAL_TYPE_EXPENSES = 5
+    End Enum
+
     ''' <summary>
     ''' Pass blnTrans True when the shared connection has a pending transaction. SqlClient refuses
     ''' to run a command on such a connection unless the command is enlisted in that transaction.

@@ -1,0 +1,96 @@
+' 001's stock count (the Inventory panel's Stock Count item, frmInvCountNew) with its count sheets
+' (frmRptInvCount with its setup) on the sample company (CreateDB + InstallCompany) on the SQL Server
+' stand-in: 10 widgets on hand at 2.50 are listed on the sheet, 7 are counted, and the variance
+' of 3 (7.50) is posted through clInvEntry against the write-off account. The sheet's data set holds
+' tblInv as the company's table, every column filled (the second UPDATE).
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Reports
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class InvCountTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub CountedQuantityPostsTheVarianceAtAverageCost()
+            ReceivablesPayablesReportsTests.CreateSample(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "INSERT INTO tblInvCat (strCategory, strDesc, bitInactive) VALUES ('HW', 'Hardware', 0)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, strCategory, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, bitOtherCmp) VALUES ('WID-1', 'Widget', 'HW', 1, 'STOCK', 'Each', 1, 0, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, strBinLoc, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 'M1', 10, 0, 10, 0, 25, 0)",
+                "UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'",
+                "UPDATE tblInv SET intExpAcct = '', intReorderQty = 0, strBuyUnit = 'Each', dteDateLastSale = '2026-01-01', dteLastPurchase = '2026-01-01', dteLastUpdated = '2026-01-01', intBOMQty = 0, strAddInfo = '', intSumNumTransYTD = 0, intSumNumTransLY = 0, " &
+                "strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strBarCode = '', strSellUnit = 'Each', strSellStockUnit = '', strItemSegment1 = '', strItemSegment2 = '', strItemSegment3 = '', strItemSegment4 = '', strBarCode2 = '', strExtendedDesc = ''",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1)")
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+
+            ' The count sheet for the main store lists the widget at its on-hand quantity.
+            Using main As New frmMain, sheet As New frmRptInvCount
+                mSystemVariables.MainForm = main
+                Try
+                    Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptInvCountSetup)(sheet,
+                        Sub(s)
+                            s.optItems.Checked = True
+                            s.lvwItems.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "WID-1").Selected = True
+                        End Sub))
+                    Dim tbl As DataTable = ReportSetupRun.Field(Of arStockCountSheets)(sheet, "aReport").DsStockCount1.Tables("tblStockCount")
+                    Assert.Equal({"WID-1 10.00"}, tbl.Rows.Cast(Of DataRow)().Select(Function(r) String.Format("{0} {1:0.00}", r(1), r(4))).ToArray())
+                    Assert.True(sheet.Viewer1.Document.Pages.Count > 0)
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+
+            Dim strDocNumber As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Stock Count").Tag))
+                                End Using
+                                Using frm As frmInvCountNew = Application.OpenForms.OfType(Of frmInvCountNew)().Single()
+                                    frm.optActual.Checked = True
+                                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm.flxAdjustment
+                                    Assert.Equal("WID-1", CStr(flx(1, 1)))
+                                    Assert.True(flx.StartEditing(1, 6))
+                                    flx.Editor.Text = "7"
+                                    flx.FinishEditing(False)
+                                    Assert.Equal(-3D, CDec(flx(1, 7)))
+                                    frm.txtComment.Text = "June count"
+                                    frm.btnRecord.PerformClick()
+                                    strDocNumber = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                ' Blank lines are set to zero on the count (the empty entry line here): confirmed.
+                                If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                dlg.DialogResult = DialogResult.Yes
+                                Return True
+                            End Function)
+            Assert.Equal("IAJ-000000001", strDocNumber)
+
+            Using cn As New SqlConnection(mSysVariables.PL_CurrentConnectionString)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("7.0000|17.5000|7.0000", value("SELECT CAST(E.decOnHand AS varchar) + '|' + CAST(E.decValue AS varchar) + '|' + CAST(B.decOnHand AS varchar) FROM tblInvExt E JOIN tblInvExtBin B ON B.strPartNumber = E.strPartNumber AND B.strLocName = E.strLocName WHERE E.strPartNumber = 'WID-1'"))
+                Assert.Equal("-7.50|7.50", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '6200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
