@@ -53,6 +53,20 @@ Namespace My
                 Return CType(Me("Palladium_Enterprise_SMSGATE_SendSMS"), String)
             End Get
         End Property
+
+        ''' <summary>
+        ''' The address of the currency converter web service (currencyconverter.Converter), from the
+        ''' program's .config file (applicationSettings); empty when none is set.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public ReadOnly Property Palladium_Enterprise_currencyconverter_Converter() As String
+            Get
+                Return CType(Me("Palladium_Enterprise_currencyconverter_Converter"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),

@@ -68,3 +68,18 @@ Public Enum EnumAccountGroup
     SubAccount = 2
 End Enum
 End Namespace
+
+Namespace NorreLio.PalladiumEnterprise
+''' <summary>
+''' The account classes the financial report preview (clFinancialReportPreview) sets apart, as it
+''' passes them to the income statement's query in the places of its cost of sales, interest, tax
+''' and operating revenue classes (ucRptIncome passes 35, 42, 43 and 30 there) and as
+''' arFinancialPreview titles their groups (1 cost of sales, 4 interest, 5 tax, 0 revenue).
+''' </summary>
+Public Module mAccountClassGroups
+    Public Const AccountClassIncome As Integer = EnumAccountClass.COGS
+    Public Const AccountClassCostofSales As Integer = EnumAccountClass.InterestExpense
+    Public Const AccountClassExpense As Integer = EnumAccountClass.IncomeTaxExpense
+    Public Const AccountClassEquity As Integer = EnumAccountClass.OperatingRevenue
+End Module
+End Namespace
