@@ -195,6 +195,7 @@ namespace System.Windows.Controls
 
     public class TextBox : global::System.Windows.Controls.Primitives.TextBoxBase
     {
+        public string Text { get; set; }
     }
 
     public class ToolBarTray : global::System.Windows.FrameworkElement

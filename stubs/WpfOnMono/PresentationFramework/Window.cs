@@ -12,8 +12,12 @@ namespace System.Windows
     {
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
+        // Nothing is shown here, so Loaded is never raised; a hosted control's handler is kept.
+        public event RoutedEventHandler Loaded;
+
         public object DataContext { get; set; }
         public double Width { get; set; }
+        public double Height { get; set; }
 
         // No binding runs here.
         public Data.BindingExpressionBase SetBinding(DependencyProperty dp, Data.BindingBase binding) => null;
@@ -24,6 +28,10 @@ namespace System.Windows
     public class Window : Controls.ContentControl
     {
         public bool Topmost { get; set; }
+        public string Title { get; set; }
+
+        // A window never opens here, so it never closes either.
+        public event EventHandler Closed;
 
         public void Hide()
         {

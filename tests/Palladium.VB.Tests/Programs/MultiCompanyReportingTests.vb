@@ -80,10 +80,10 @@ Namespace Programs
         End Sub
 
         ''' <summary>A company with its financial years and the usual account legend.</summary>
-        Private Function CreateCompanyWithYear(ByVal strYearStarts As String, ByVal strYearEnds As String) As String
-            Return New SqlConnectionStringBuilder(server.CreateCompany(
+        Private Function CreateCompanyWithYear(ByVal strYearStarts As String, ByVal strYearEnds As String, ParamArray strExtraSql() As String) As String
+            Return New SqlConnectionStringBuilder(server.CreateCompany({
                 "INSERT INTO tblCompany (strName, dteYearStarts, dteYearEnds, dteLYStarted, dteLYEnded) VALUES ('Co', '" & strYearStarts & "', '" & strYearEnds & "', '2023-03-01', '2024-02-29')",
-                "INSERT INTO tblAccountsLegend (intAccType, intGLNumberFrom, intGLNumberTo) VALUES (1, 10000000, 19999999), (2, 20000000, 29999999), (3, 30000000, 39999999), (4, 40000000, 49999999), (5, 50000000, 59999999)")).InitialCatalog.Substring(5)
+                "INSERT INTO tblAccountsLegend (intAccType, intGLNumberFrom, intGLNumberTo) VALUES (1, 10000000, 19999999), (2, 20000000, 29999999), (3, 30000000, 39999999), (4, 40000000, 49999999), (5, 50000000, 59999999)"}.Concat(strExtraSql).ToArray())).InitialCatalog.Substring(5)
         End Function
 
         <Fact>
@@ -106,6 +106,82 @@ Namespace Programs
                 Next
                 Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New clMultiDates)
                 Assert.EndsWith("year end is different from other companies.", ex.Message)
+            End Using
+        End Sub
+
+        ''' <summary>A company of the shared year whose bank and sales accounts hold an opening balance and a sale on 1 June 2024.</summary>
+        Private Function CreateCompanyWithSale(ByVal decOpening As Decimal, ByVal decSale As Decimal, ParamArray strExtraSql() As String) As String
+            Return CreateCompanyWithYear("2024-03-01", "2025-02-28", {
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, decOpenBalance) VALUES ('10000000', 'Bank', 1, 1, " & decOpening & "), ('40000000', 'Sales', 4, 1, 0)",
+                "INSERT INTO tblJournal (dteJournalDate) VALUES ('2024-06-01')",
+                "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (1, '10000000', " & decSale & "), (1, '40000000', " & decSale & ")"}.Concat(strExtraSql).ToArray())
+        End Function
+
+        ''' <summary>Signs in and checks only the given companies, as the user picks them on frmMCR.</summary>
+        Private Function SignInFor(ParamArray strCompanies() As String) As frmMCR
+            Dim frm As frmMCR = SignIn(server.CreateCompany())
+            For Each item As ListViewItem In frm.lvwCompanies.Items
+                item.Checked = strCompanies.Contains(item.Text)
+            Next
+            frm.txtTitle.Text = "Group"
+            Return frm
+        End Function
+
+        ''' <summary>
+        ''' Presses a setup's OK as its button would (the WPF stand-in wires no clicks). The setup runs the
+        ''' report and then opens the WPF viewer, which can't be shown under Mono; so can't the error
+        ''' dialog the setup's own handling shows for that, which ends the run.
+        ''' </summary>
+        Private Sub PressOK(ByVal uc As Object)
+            Dim ex = Assert.Throws(Of TargetInvocationException)(
+                Sub() uc.GetType().GetMethod("OK_Button_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(uc, {Nothing, Nothing}))
+            Assert.IsType(Of PlatformNotSupportedException)(ex.InnerException)
+        End Sub
+
+        <Fact>
+        Public Sub TrialBalanceAddsUpTheCompaniesAndIsExportedAndEmailed()
+            Dim strFirst As String = CreateCompanyWithSale(100, 500)
+            ' The second company's later sale falls after the as-at date.
+            Dim strSecond As String = CreateCompanyWithSale(0, 300,
+                "INSERT INTO tblJournal (dteJournalDate) VALUES ('2025-01-15')",
+                "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (2, '10000000', 70), (2, '40000000', 70)")
+            Using frm As frmMCR = SignInFor(strFirst, strSecond)
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.lnkTrialBal, {EventArgs.Empty})
+                Using setup As frmRptGLTrialBalSetup = frm.OwnedForms.OfType(Of frmRptGLTrialBalSetup)().Single()
+                    Dim uc As ucRptTrialBalSetup = setup.ucRptTrialBalSetup
+                    uc.optCurrentYear.IsChecked = True
+                    uc.chkOmitZero.IsChecked = True
+                    uc.dtpAsAt.EditValue = #12/31/2024#
+                    PressOK(uc)
+
+                    Dim rows = uc.aReport.DsTrialBal1.tblTrialBal.Rows.Cast(Of DataRow)().ToList()
+                    Assert.Equal({"10000000", "40000000"}, rows.Select(Function(r) CStr(r(0))).ToArray())
+                    Assert.Equal({900D, 0D}, {CDec(rows(0)(2)), CDec(rows(0)(3))})
+                    Assert.Equal({0D, 800D}, {CDec(rows(1)(2)), CDec(rows(1)(3))})
+                    Assert.True(uc.aReportExport.Document.Pages.Count > 0)
+
+                    ' The viewer's Excel export and e-mail (its menu items) hand the export copy on to
+                    ' clExportReports; the e-mail goes through clEmail to Outlook, which keeps it as a draft.
+                    Dim viewer As New RptReportViewer(Nothing) With {.objUserControl = uc, .strReportFilterName = ReportNames.strTrialBalance}
+                    Dim menu = Sub(strItem As String) viewer.GetType().GetMethod(strItem, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(viewer, {Nothing, Nothing})
+                    Dim drafts = New Microsoft.Office.Interop.Outlook.Application().GetNamespace("MAPI").GetDefaultFolder(Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderDrafts).Items
+                    Dim intDrafts As Integer = drafts.Count
+                    menu("MenuItemEmailExcel_OnClick")
+                    Assert.Equal(intDrafts + 1, drafts.Count)
+                    Dim mail = CType(drafts(drafts.Count), Microsoft.Office.Interop.Outlook.MailItem)
+                    Assert.StartsWith("Group - ", mail.Subject)
+                    Assert.EndsWith(".xls", mail.Attachments(1).FileName)
+                    ' The export is written to the temp folder and handed to the desktop to open, which
+                    ' this machine has none of.
+                    Dim dteExport As Date = Date.Now.AddSeconds(-1)
+                    Try
+                        menu("MenuItemExportExcel_OnClick")
+                    Catch ex As TargetInvocationException When TypeOf ex.InnerException Is System.ComponentModel.Win32Exception
+                    End Try
+                    Dim files = New IO.DirectoryInfo(IO.Path.GetTempPath()).GetFiles("Group - _*.xls").Where(Function(f) f.LastWriteTime >= dteExport).ToList()
+                    Assert.NotEmpty(files)
+                    files.ForEach(Sub(f) f.Delete())
+                End Using
             End Using
         End Sub
 
