@@ -112,7 +112,7 @@ Namespace Programs
         ''' <summary>A company of the shared year whose bank and sales accounts hold an opening balance and a sale on 1 June 2024.</summary>
         Private Function CreateCompanyWithSale(ByVal decOpening As Decimal, ByVal decSale As Decimal, ParamArray strExtraSql() As String) As String
             Return CreateCompanyWithYear("2024-03-01", "2025-02-28", {
-                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, decOpenBalance) VALUES ('10000000', 'Bank', 1, 1, " & decOpening & "), ('40000000', 'Sales', 4, 1, 0)",
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, decOpenBalance) VALUES ('10000000', 'Bank', 1, 1, 2, " & decOpening & "), ('40000000', 'Sales', 4, 1, 20, 0)",
                 "INSERT INTO tblJournal (dteJournalDate) VALUES ('2024-06-01')",
                 "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (1, '10000000', " & decSale & "), (1, '40000000', " & decSale & ")"}.Concat(strExtraSql).ToArray())
         End Function
@@ -181,6 +181,86 @@ Namespace Programs
                     Dim files = New IO.DirectoryInfo(IO.Path.GetTempPath()).GetFiles("Group - _*.xls").Where(Function(f) f.LastWriteTime >= dteExport).ToList()
                     Assert.NotEmpty(files)
                     files.ForEach(Sub(f) f.Delete())
+                End Using
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' A company named strName of the shared year, with its sale (and the second's rent paid in
+        ''' June) in the journal and a customer invoice of 15 November 2024 still open.
+        ''' </summary>
+        Private Function CreateTradingCompany(ByVal strName As String, ByVal decOpening As Decimal, ByVal decSale As Decimal, ByVal decRent As Decimal) As String
+            Return CreateCompanyWithSale(decOpening, decSale,
+                "UPDATE tblCompany SET strName = '" & strName & "'",
+                "INSERT INTO tblGLSegmentFormatSetup (strGLAccountSegment, intSeg1Length) VALUES ('Account', 8)",
+                "INSERT INTO tblCoOpts (intRecPeriod1, intRecPeriod2, intRecPeriod3) VALUES (30, 60, 90)",
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, bitLinkCEarnings) VALUES ('30000000', 'Current Earnings', 3, 1, 15, 1), ('50000000', 'Rent', 5, 1, 25, 0)",
+                "INSERT INTO tblJournal (dteJournalDate) VALUES ('2024-06-20')",
+                "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (2, '10000000', " & -decRent & "), (2, '50000000', " & decRent & ")",
+                "INSERT INTO tblCustTrans (lngCustTrID, strCustName, dteJournalDate) VALUES (1, 'ACME', '2024-11-15')",
+                "INSERT INTO tblCustTransDT (lngCustTrID, decAmount, decAmountF, dteJournalDate, bitReversed) VALUES (1, " & decSale & ", 0, '2024-11-15', 0)")
+        End Function
+
+        ''' <summary>Opens a report's setup from its link on frmMCR.</summary>
+        Private Function OpenSetup(Of T As Form)(ByVal frm As frmMCR, ByVal lnk As LinkLabel) As T
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lnk, {EventArgs.Empty})
+            Return frm.OwnedForms.OfType(Of T)().Single()
+        End Function
+
+        ''' <summary>The rows a setup's run gathered (its data set, which the report's layout reads).</summary>
+        Private Function Gathered(ByVal uc As Object) As List(Of Object())
+            Dim ds = CType(uc.GetType().GetField("myDataSet", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(uc), DataSet)
+            Return ds.Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray).ToList()
+        End Function
+
+        <Fact>
+        Public Sub BalanceSheetAndIncomeStatementAddUpTheCompaniesAccounts()
+            Dim strNorth As String = CreateTradingCompany("North", 100, 500, 50)
+            Dim strSouth As String = CreateTradingCompany("South", 0, 300, 0)
+            Using frm As frmMCR = SignInFor(strNorth, strSouth)
+                Using setup = OpenSetup(Of frmRptGLBalSheetSetup)(frm, frm.lnkBalSheet)
+                    setup.ucRptBalSheetSetup.optCurrentYear.IsChecked = True
+                    setup.ucRptBalSheetSetup.dtpAsAt.EditValue = #12/31/2024#
+                    PressOK(setup.ucRptBalSheetSetup)
+                    ' The bank of both, and the earnings of both: revenue less expenses.
+                    Dim rows = Gathered(setup.ucRptBalSheetSetup)
+                    Assert.Equal({"10000000|Bank|850", "30000000|Current Earnings|750"}, rows.Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(3)).ToString("0")).ToArray())
+                End Using
+                Using setup = OpenSetup(Of frmRptGLIncomeSetup)(frm, frm.lnkIncome)
+                    setup.ucRptIncomeSetup.optCurrentYear.IsChecked = True
+                    setup.ucRptIncomeSetup.dtpStart.EditValue = #3/1/2024#
+                    setup.ucRptIncomeSetup.dtpFinish.EditValue = #12/31/2024#
+                    PressOK(setup.ucRptIncomeSetup)
+                    Dim rows = Gathered(setup.ucRptIncomeSetup)
+                    Assert.Equal({"40000000|Sales|800", "50000000|Rent|50"}, rows.Select(Function(r) r(0) & "|" & r(1) & "|" & CDec(r(3)).ToString("0")).ToArray())
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub IncomeSummaryDetailAndAgedAnalysisShowEachCompanyUnderItsName()
+            Dim strNorth As String = CreateTradingCompany("North", 100, 500, 50)
+            Dim strSouth As String = CreateTradingCompany("South", 0, 300, 0)
+            Using frm As frmMCR = SignInFor(strNorth, strSouth)
+                Using setup = OpenSetup(Of frmRptGLIncomeSumSet)(frm, frm.lnkIncomeSum)
+                    setup.ucRptIncomeSumSet.optCurrentYear.IsChecked = True
+                    setup.ucRptIncomeSumSet.dtpAsAt.EditValue = #12/31/2024#
+                    PressOK(setup.ucRptIncomeSumSet)
+                    Dim rows = Gathered(setup.ucRptIncomeSumSet).Where(Function(r) CDec(r(3)) <> 0)
+                    Assert.Equal({"North|40000000 Sales|500", "North|50000000 Rent|50", "South|40000000 Sales|300"}, rows.Select(Function(r) r(0) & "|" & r(2) & "|" & CDec(r(3)).ToString("0")).ToArray())
+                End Using
+                Using setup = OpenSetup(Of frmRptGLIncomeDTSet)(frm, frm.lnkIncomeDT)
+                    setup.ucRptIncomeDTSet.optCurrentYear.IsChecked = True
+                    setup.ucRptIncomeDTSet.dtpAsAt.EditValue = #12/31/2024#
+                    PressOK(setup.ucRptIncomeDTSet)
+                    Dim rows = Gathered(setup.ucRptIncomeDTSet).Where(Function(r) CDec(r(4)) <> 0)
+                    Assert.Equal({"North|40000000 Sales|6|500", "North|50000000 Rent|6|50", "South|40000000 Sales|6|300"}, rows.Select(Function(r) r(0) & "|" & r(2) & "|" & CDate(r(3)).Month & "|" & CDec(r(4)).ToString("0")).ToArray())
+                End Using
+                Using setup = OpenSetup(Of frmRptGLAgedSet)(frm, frm.lnkSummaryAged)
+                    setup.ucRptAgedSet.dtpAsAt.EditValue = #12/31/2024#
+                    PressOK(setup.ucRptAgedSet)
+                    ' 46 days old at the date: the 31 - 60 days column.
+                    Assert.Equal({"North|ACME|500|0|500|0|0", "South|ACME|300|0|300|0|0"}, Gathered(setup.ucRptAgedSet).Select(Function(r) String.Join("|", r.Select(Function(v) If(TypeOf v Is Decimal, CDec(v).ToString("0"), v)))).ToArray())
                 End Using
             End Using
         End Sub
