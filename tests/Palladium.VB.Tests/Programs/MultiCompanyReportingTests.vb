@@ -1,5 +1,6 @@
-' 013's multi-company reporting tool (frmMCR) as it starts: the sign-in dialog (frmSplash) against
-' the SQL Server stand-in, the list of companies of this version, and the report links' refusals.
+' 013's multi-company reporting tool (frmMCR): the sign-in dialog (frmSplash) against the SQL Server
+' stand-in, the list of companies of this version, the report links' refusals, and the reports run
+' from their setups (WPF user controls, built on the WPF stand-in) across two companies.
 Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -146,8 +147,7 @@ Namespace Programs
                 "INSERT INTO tblJournal (dteJournalDate) VALUES ('2025-01-15')",
                 "INSERT INTO tblJournalEnt (lngJourID, intGLNumber, decAmount) VALUES (2, '10000000', 70), (2, '40000000', 70)")
             Using frm As frmMCR = SignInFor(strFirst, strSecond)
-                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.lnkTrialBal, {EventArgs.Empty})
-                Using setup As frmRptGLTrialBalSetup = frm.OwnedForms.OfType(Of frmRptGLTrialBalSetup)().Single()
+                Using setup = OpenSetup(Of frmRptGLTrialBalSetup)(frm, frm.lnkTrialBal)
                     Dim uc As ucRptTrialBalSetup = setup.ucRptTrialBalSetup
                     uc.optCurrentYear.IsChecked = True
                     uc.chkOmitZero.IsChecked = True
