@@ -160,5 +160,10 @@ namespace Palladium.DAL
         /// Only a single value exists for this one, with no list to match it.
         /// </summary>
         public string VendCustType { get; set; }
+        /// <summary>
+        /// The bank manager line this allocation belongs to: its line (DTID) and account, as
+        /// BMSetup.strKey gives them for the line.
+        /// </summary>
+        public string strKey { get { return DTID + "|" + ParentAccountName; } }
     }
 }

@@ -171,5 +171,17 @@ namespace Palladium.DAL
         /// </summary>
         public DialogResult ResultWarningMessageForVendor { get; set; }
         public DialogResult ResultWarningMessageForCustomer { get; set; }
+        /// <summary>
+        /// Rows picked out of a group; the group check adds the unpicked ones.
+        /// </summary>
+        public bool Selected { get; set; }
+        /// <summary>
+        /// The key that ties a line to its allocations (BMAllocations.strKey): line and account.
+        /// </summary>
+        public string strKey { get { return ID + "|" + AccountName; } }
+        /// <summary>
+        /// Whether an allocation belongs to this line, as the recording saves them.
+        /// </summary>
+        public bool Legacy_Match(BMAllocations allocation) { return allocation.strKey == strKey; }
     }
 }

@@ -104,11 +104,11 @@ Partial Public Class ucBankManager
         frmBankManagerStatementPreviews.UcBankManagerStatementPreviews1.LoadImports(StartDate, EndDate, PerUser)
 
 
-        If frmBankManagerStatementPreviews.ShowDialog() = Forms.DialogResult.OK Then
+        If frmBankManagerStatementPreviews.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim lngImportedID As Integer = frmBankManagerStatementPreviews.UcBankManagerStatementPreviews1.lngImportedID
 
             frmBankManagerStatementPreview.UcBankManagerStatementPreview1.SetItemSourcesFromID(lngImportedID)
-            If frmBankManagerStatementPreview.ShowDialog() = Forms.DialogResult.OK Then
+            If frmBankManagerStatementPreview.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ImportedStatement(lngImportedID)
                 ' The preview form is closed on both outcomes so it can be shown again.
                 frmBankManagerStatementPreview.Close()
@@ -139,22 +139,22 @@ Partial Public Class ucBankManager
         If Not PreviewBeforeRecord Then
             If Not CheckRecorded() Then
                 Try
-                    Dim result As MessageBoxResult
-                    result = MessageBox.Show("This action will record the transaction. Do you wish to continue?", Forms.Application.ProductName, MessageBoxButton.YesNo, MessageBoxImage.Question)
-                    If Not result = MessageBoxResult.Yes Then
+                    Dim result As Windows.MessageBoxResult
+                    result = Windows.MessageBox.Show("This action will record the transaction. Do you wish to continue?", Windows.Forms.Application.ProductName, Windows.MessageBoxButton.YesNo, Windows.MessageBoxImage.Question)
+                    If Not result = Windows.MessageBoxResult.Yes Then
                         Exit Sub
                     End If
 
                     ' The Finally restores the cursor even when the user declines and the Sub
                     ' exits early.
-                    My.Forms.frmBankManager.Cursor = Forms.Cursors.WaitCursor
+                    My.Forms.frmBankManager.Cursor = Windows.Forms.Cursors.WaitCursor
 
 
                     RecordBankManager()
 
                 Catch
                 Finally
-                    My.Forms.frmBankManager.Cursor = Forms.Cursors.Default
+                    My.Forms.frmBankManager.Cursor = Windows.Forms.Cursors.Default
                 End Try
                 ' Checked again because errors from recording are swallowed above. A failed record
                 ' therefore ends here instead of printing an unrecorded batch.
@@ -164,9 +164,9 @@ Partial Public Class ucBankManager
             ' A save happens only while btnSaveandClose is enabled. Otherwise the preview reads
             ' what is already stored.
             If btnSaveandClose.IsEnabled Then
-                Dim result As MessageBoxResult
-                result = MessageBox.Show("This action will save the document. Do you wish to continue?", Forms.Application.ProductName, MessageBoxButton.YesNo, MessageBoxImage.Question)
-                If Not result = MessageBoxResult.Yes Then
+                Dim result As Windows.MessageBoxResult
+                result = Windows.MessageBox.Show("This action will save the document. Do you wish to continue?", Windows.Forms.Application.ProductName, Windows.MessageBoxButton.YesNo, Windows.MessageBoxImage.Question)
+                If Not result = Windows.MessageBoxResult.Yes Then
                     Exit Sub
                 End If
                 SaveBankManager()
@@ -341,7 +341,7 @@ Partial Public Class ucBankManager
             If Not CheckRecorded() Then
                 ' The second button (No) is the default, so pressing Enter keeps the current
                 ' transaction. A recorded batch is replaced without asking.
-                If Forms.MessageBox.Show("Are you sure you want to start a new transaction?", Forms.Application.ProductName, Forms.MessageBoxButtons.YesNo, Forms.MessageBoxIcon.Question, Forms.MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
+                If Windows.Forms.MessageBox.Show("Are you sure you want to start a new transaction?", Windows.Forms.Application.ProductName, Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, Windows.Forms.MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
                     Return False
                 Else
                     Return True

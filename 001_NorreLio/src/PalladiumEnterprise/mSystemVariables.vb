@@ -40,6 +40,8 @@ Namespace NorreLio.PalladiumEnterprise
         Friend PL_MaxDate As Date = New Date(9998, 12, 31)
         ''' <summary>The date mask of the WPF report setups' date boxes (x:Static), as their sibling setups write it.</summary>
         Public DateEditFormat As String = "dd-MMM-yyyy"
+        ''' <summary>The mask of the WPF amount boxes' style (x:Static), as the bank manager's amount boxes write it.</summary>
+        Public Money As String = "n2"
 
 #End Region
 

@@ -27,7 +27,7 @@ Partial Public Class ucBankManager
 
 
             Dim dtCustomStatement As New DataTable
-            Dim ImportMapping As New List(Of Palladium.Entities.Business.ImportLayoutMapping)
+            Dim ImportMapping As New List(Of Global.Palladium.Entities.Business.ImportLayoutMapping)
             '---- Get Mapped Details for given layout 
             Dim cmd As New SqlClient.SqlCommand("GetImportLayoutMappings", cn)
             cmd.CommandType = CommandType.StoredProcedure
@@ -40,7 +40,7 @@ Partial Public Class ucBankManager
             End If
             Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 Do While dr.Read
-                    Dim R As New Palladium.Entities.Business.ImportLayoutMapping
+                    Dim R As New Global.Palladium.Entities.Business.ImportLayoutMapping
                     R.SourceField = CStr(dr("SourceField"))
                     ' The stored value is read as text and then converted, so a value that isn't a
                     ' whole number throws here.
@@ -61,7 +61,7 @@ Partial Public Class ucBankManager
 
             ' Each column read below must exist in the mapped table. A name missing from the
             ' layout makes the row indexer throw.
-            dtCustomStatement = (New Palladium.ViewModels.HelperClasses.CustomLayoutHelper).GetMappedImportLayout(layoutFileType, file, ImportMapping)
+            dtCustomStatement = (New Global.Palladium.ViewModels.HelperClasses.CustomLayoutHelper).GetMappedImportLayout(layoutFileType, file, ImportMapping)
             Dim customerlist As String = ""
             Dim VendorList As String = ""
             Dim glList As String = ""
@@ -340,8 +340,8 @@ Partial Public Class ucBankManager
     ''' Sends the edit to the receipt or payment handler based on the DocumentType of the current
     ''' grid item. Any other type does nothing. No value is assigned, so the result is always False.
     ''' </summary>
-    Friend Function FlxAfterEditAllocation(ByVal bmAllocation As Palladium.DAL.BMAllocations, ByVal Col As Integer) As Boolean
-        Dim bmSetup As Palladium.DAL.BMSetup = CType(gcBankManager.CurrentItem, Palladium.DAL.BMSetup)
+    Friend Function FlxAfterEditAllocation(ByVal bmAllocation As Global.Palladium.DAL.BMAllocations, ByVal Col As Integer) As Boolean
+        Dim bmSetup As Global.Palladium.DAL.BMSetup = CType(gcBankManager.CurrentItem, Global.Palladium.DAL.BMSetup)
         Select Case bmSetup.DocumentType
             Case "Receipt"
                 FlxAfterEditAllocationReceipts(bmSetup, bmAllocation, Col)

@@ -57,7 +57,7 @@ Partial Public Class ucBankManager
 
     Private Function CalcOverdueInterestAllocations()
 
-        Dim itemSrc = CType(gcAllocations.ItemsSource, BindingList(Of Palladium.DAL.BMAllocations))
+        Dim itemSrc = CType(gcAllocations.ItemsSource, BindingList(Of Global.Palladium.DAL.BMAllocations))
 
         Dim strParentAcc As String = gcAllocations.GetFocusedRowCellDisplayText("AccountName")
         Dim lngDTID As Int32 = gcAllocations.GetFocusedRowCellDisplayText("ID")
@@ -149,7 +149,7 @@ Partial Public Class ucBankManager
 
     Private Sub CalcCreditDebit()
 
-        Dim itemsBank = CType(gcBankManager.ItemsSource, BindingList(Of Palladium.DAL.BMSetup))
+        Dim itemsBank = CType(gcBankManager.ItemsSource, BindingList(Of Global.Palladium.DAL.BMSetup))
 
         If itemsBank Is Nothing = False Then
 
@@ -172,7 +172,7 @@ Partial Public Class ucBankManager
 
         Try
 
-            Dim itemsBank = CType(gcBankManager.ItemsSource, BindingList(Of Palladium.DAL.BMSetup))
+            Dim itemsBank = CType(gcBankManager.ItemsSource, BindingList(Of Global.Palladium.DAL.BMSetup))
 
             If itemsBank Is Nothing = False Then
 
@@ -195,13 +195,13 @@ Partial Public Class ucBankManager
     ''' A new row is added only when no blank row exists, so there is at most one. Otherwise the
     ''' returned BMSetup is not in the grid.
     ''' </summary>
-    Function CheckAddNewRow() As Palladium.DAL.BMSetup
+    Function CheckAddNewRow() As Global.Palladium.DAL.BMSetup
 
         Call CalcCreditDebit()
 
-        Dim rowBMSetup As New Palladium.DAL.BMSetup
+        Dim rowBMSetup As New Global.Palladium.DAL.BMSetup
 
-        Dim itemSetup = CType(gcBankManager.ItemsSource, BindingList(Of Palladium.DAL.BMSetup))
+        Dim itemSetup = CType(gcBankManager.ItemsSource, BindingList(Of Global.Palladium.DAL.BMSetup))
 
         Dim items = itemSetup.Where(Function(B) IsNothing(B.DocumentType) = True And IsNothing(B.AccountType) = True And IsNothing(B.AccountName) = True).Take(1)
 
@@ -279,7 +279,7 @@ Partial Public Class ucBankManager
 
         'Update if any changes have been made
 
-        Dim BMAllocations = CType(gcAllocations.ItemsSource, BindingList(Of Palladium.DAL.BMAllocations))
+        Dim BMAllocations = CType(gcAllocations.ItemsSource, BindingList(Of Global.Palladium.DAL.BMAllocations))
 
         ' The loop runs backwards so that removing an item does not shift the next index and skip
         ' it. It drops this row's allocations that were recorded under a different account name.

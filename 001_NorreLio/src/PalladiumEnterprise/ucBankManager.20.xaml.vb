@@ -13,7 +13,7 @@ Partial Public Class ucBankManager
         ' This query is deferred, so each For Each below filters and sorts the binding list again.
         ' The loops change neither the ID nor DueAmountIncl, so each pass sees the same
         ' allocations, smallest due amount first.
-        Dim Allocations = From t In CType(gcAllocations.ItemsSource, BindingList(Of BMAllocations)) Where t.BMSetup_ID = BMrow.Id Order By t.DueAmountIncl
+        Dim Allocations = From t In CType(gcAllocations.ItemsSource, BindingList(Of BMAllocations)) Where t.DTID = BMrow.ID Order By t.DueAmountIncl
 
         ' Posted lines are never rematched.
         If BMrow.Posted Then Exit Sub

@@ -218,7 +218,7 @@ Partial Public Class ucBankManager
         Try
             ' Only allocations whose BatchDTID matches the row's ID count. With none, the sum is 0
             ' and the check passes.
-            Dim Query1 = lstSelectedAllocationsRows.AsEnumerable().Where(Function(p) p.BatchDTID = bmRow.ID)
+            Dim Query1 = lstSelectedAllocationsRows.AsEnumerable().Where(Function(p) p.DTID = bmRow.ID)
             Dim AllocationTotal As Object = Query1.Sum(Function(p) CDec(p.ReceiptAmount))
 
             ' The line amount is taken as an absolute value, but the allocation total is not.

@@ -450,7 +450,7 @@ Partial Public Class ucBankManager
     ''' Imports transactions straight from the feed model. The type comes only from baseType, not
     ''' from the amount's sign.
     ''' </summary>
-    Private Sub ImportFromOnline(ByVal transModel As Global.Palladium.Entities.Yodlee.TransactionsModel, ByVal dt As DataTable)
+    Private Sub ImportFromOnline(ByVal transModel As Global.Palladium.ViewModels.YodleeIntegrationService.TransactionsModel, ByVal dt As DataTable)
         Dim counter As Integer = 1
 
         Dim newrow(7) As String '0 account Type, 1 transaction Date, 2 transaction amount , 3 tranid number, 4 transaction description, 5 cheque number, 6 type of transaction (inv)

@@ -21,7 +21,6 @@ Partial Public Class ucBankManager
     Friend WithEvents txtSourceDoc As DevExpress.Xpf.Editors.TextEdit
     Friend WithEvents cboCurrency As DevExpress.Xpf.Editors.ComboBoxEdit
     Friend WithEvents lblBankExchange As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents nudBankExchange As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents cmdBankExchange As System.Windows.Controls.Image
     Friend WithEvents lblPaidBy As DevExpress.Xpf.LayoutControl.LayoutItem
     Friend WithEvents cboPaidBy As DevExpress.Xpf.Editors.ComboBoxEdit
@@ -33,7 +32,6 @@ Partial Public Class ucBankManager
     Friend WithEvents txtComment1 As DevExpress.Xpf.Editors.TextEdit
     Friend WithEvents tbPosted As System.Windows.Controls.TextBlock
     Friend WithEvents tbNotPosted As System.Windows.Controls.TextBlock
-    Friend WithEvents gcBankManager As DevExpress.Xpf.Grid.GridControl
     Friend WithEvents mnuDelete As System.Windows.Controls.MenuItem
     Friend WithEvents colDocumentType As DevExpress.Xpf.Grid.GridColumn
     Friend WithEvents colAccountType As DevExpress.Xpf.Grid.GridColumn
@@ -46,18 +44,12 @@ Partial Public Class ucBankManager
     Friend WithEvents TableView As DevExpress.Xpf.Grid.TableView
     Friend WithEvents tbCredits As System.Windows.Controls.TextBlock
     Friend WithEvents tbDebits As System.Windows.Controls.TextBlock
-    Friend WithEvents nudReceiptAmt As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents btnAutoMatch1 As System.Windows.Controls.Button
-    Friend WithEvents nudReceipt As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents nudWitholdTax As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents nudDeposit As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents lblDueExclVal As DevExpress.Xpf.Editors.TextEdit
-    Friend WithEvents nudReceiptUnmatched As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents lblTotalAmt As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents nudTotal As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents btnMatchAll As System.Windows.Controls.Button
     Friend WithEvents btnUnMatchAll As System.Windows.Controls.Button
-    Friend WithEvents nudDiscMatched As DevExpress.Xpf.Editors.SpinEdit
 
 #Region "EVENT - Withhold Tax Code - CHANGED"
     ''' <summary>

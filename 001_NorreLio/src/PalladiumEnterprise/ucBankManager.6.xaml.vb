@@ -35,7 +35,7 @@ Partial Public Class ucBankManager
             ' This query is deferred, so every For Each below re-reads the current allocation list
             ' for this customer.
             Dim qry = From l In lstAllocations
-                      Where l.CustLink = bmRow.AccountName
+                      Where l.ParentAccountName = bmRow.AccountName
 
             Dim ReceiptTotal As Decimal = 0
             Dim DiscountTotal As Decimal = 0
@@ -466,7 +466,7 @@ Partial Public Class ucBankManager
                 Dim custname As String = bmRow.AccountName
                 Dim currency As String = String.Empty
                 Dim lstAllocationPerReceipt As List(Of BMAllocations) = (From l In lstAllocations
-                                                                         Where l.CustLink = bmRow.AccountName).ToList
+                                                                         Where l.ParentAccountName = bmRow.AccountName).ToList
                 Dim strDocumentNumber As String = String.Empty 'TO HOLD FIRST DOC NUMBER ATTACHED AS AN ALLOCATION
                 ' A bank account with department 0 skips the department warning entirely.
                 Dim intDocumentDepartmentID As Integer = mSysFunctions.GetDepartmentNumber(receiptaccount)

@@ -40,7 +40,7 @@ Partial Public Class ucBankManager
             Dim bmAllocationsBindingList As System.ComponentModel.BindingList(Of Global.Palladium.DAL.BMAllocations) = DirectCast(gcAllocations.ItemsSource, System.ComponentModel.BindingList(Of Global.Palladium.DAL.BMAllocations))
             ' The query is deferred, so each For Each over it re-reads the allocations currently
             ' in the grid list for this line.
-            Dim bmAllocations = bmAllocationsBindingList.Where(Function(x) x.SubID = bmRow.ID)
+            Dim bmAllocations = bmAllocationsBindingList.Where(Function(x) x.DTID = bmRow.ID)
 
             bmRow.isForeign = False
             For Each alloc As Global.Palladium.DAL.BMAllocations In bmAllocations
@@ -310,7 +310,7 @@ Partial Public Class ucBankManager
                 Dim lstOrderedAllocs As List(Of Global.Palladium.DAL.BMAllocations)
                 ' ToList takes a fixed snapshot of this line's allocations for the department
                 ' checks.
-                lstOrderedAllocs = bmAllocationsBindingList.Where(Function(x) x.SubID = bmRow.ID).ToList()
+                lstOrderedAllocs = bmAllocationsBindingList.Where(Function(x) x.DTID = bmRow.ID).ToList()
                 Dim strDocumentNumberAsPerGrid As String = String.Empty
 
                 'Retriving the contact from and to departments and compare the departments vendors originally priorities

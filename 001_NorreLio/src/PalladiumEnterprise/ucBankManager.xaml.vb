@@ -48,7 +48,7 @@ Partial Public Class ucBankManager
     Private dtePickerStartDate As DateTime  ' moved the local variable to form level
     Private dtePickerEndDate As DateTime    ' moved the local variable to form level
     Private dicMandatoryFields As Dictionary(Of String, Boolean)
-    Friend imageNavigator As New ImageNavigator
+    Friend imageNavigator As New ucImageNavigator
     Private companyOptions As New Global.Palladium.DAL.CompanyOptions
 
     Public dtImportedStatement As DataTable
@@ -67,6 +67,8 @@ Partial Public Class ucBankManager
     Dim blnFormLoading As Boolean = False
     Dim blnFNBIntrimVerified As Boolean = False
     Dim blnFNBIntrim As Boolean = False
+    ' Nothing sets it: the allocation checks count zero-due lines too.
+    Dim blnIgnoreZeroAllocations As Boolean = False
     Dim strDefCBPayments As String = ""
     Dim strDefCBReceipts As String = ""
     Dim oTaxCodesReceipts As clTaxCodes
@@ -132,12 +134,9 @@ Partial Public Class ucBankManager
 #Region " Controls "
     Friend WithEvents cboWTTaxCode As DevExpress.Xpf.Editors.ComboBoxEdit
     Friend WithEvents cboWTTaxCodeHidden As DevExpress.Xpf.Editors.ComboBoxEdit
-    Friend WithEvents nudWithholdTaxAmt As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents cmdChangeWT As DevExpress.Xpf.Editors.ButtonEdit
     Friend WithEvents lblCustExchange As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents nudCustExchange As DevExpress.Xpf.Editors.SpinEdit
     Friend WithEvents cmdCustExchange As System.Windows.Controls.Image
-    Friend WithEvents gcAllocations As DevExpress.Xpf.Grid.GridControl
     Friend WithEvents colAID As DevExpress.Xpf.Grid.GridColumn
     Friend WithEvents colADTID As DevExpress.Xpf.Grid.GridColumn
     Friend WithEvents colAParentAccountName As DevExpress.Xpf.Grid.GridColumn
@@ -154,7 +153,6 @@ Partial Public Class ucBankManager
     Friend WithEvents colADiscAvail As DevExpress.Xpf.Grid.GridColumn
     Friend WithEvents colADiscTaken As DevExpress.Xpf.Grid.GridColumn
     Friend WithEvents colAReceiptAmount As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents tblAllocationsView As DevExpress.Xpf.Grid.TableView
 #End Region
 
     Public Sub New()

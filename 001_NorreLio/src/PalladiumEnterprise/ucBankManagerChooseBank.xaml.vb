@@ -120,7 +120,7 @@ Public Class ucBankManagerChooseBank
                 dr.Close()
             End Using
             'add already gotten custom layouts from the database to custom layout list
-            For Each layout In customLists
+            For Each layout As String In customLists
                 cboBank.Items.Add(layout)
             Next
 
