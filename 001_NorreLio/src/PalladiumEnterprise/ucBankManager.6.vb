@@ -5,51 +5,6 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucBankManager
     Inherits System.Windows.Controls.UserControl
 
-    Friend WithEvents ucUserControl As ucBankManager
-    Friend WithEvents mnuFileRecord As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuExit As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuCenters As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuEditMappings As System.Windows.Controls.MenuItem
-    Friend WithEvents btnReverse As System.Windows.Controls.MenuItem
-    Friend WithEvents btnRecord As System.Windows.Controls.MenuItem
-    Friend WithEvents btnSaveandClose As System.Windows.Controls.MenuItem
-    Friend WithEvents brdMenuButton As System.Windows.Controls.Border
-    Friend WithEvents mnuPrintPrint As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuPrintPreview As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuPrintPreviewBeforeRecord As System.Windows.Controls.MenuItem
-    Friend WithEvents dtpDocDate As DevExpress.Xpf.Editors.DateEdit
-    Friend WithEvents txtSourceDoc As DevExpress.Xpf.Editors.TextEdit
-    Friend WithEvents cboCurrency As DevExpress.Xpf.Editors.ComboBoxEdit
-    Friend WithEvents lblBankExchange As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents cmdBankExchange As System.Windows.Controls.Image
-    Friend WithEvents lblPaidBy As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents cboPaidBy As DevExpress.Xpf.Editors.ComboBoxEdit
-    Friend WithEvents lblRecon As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents chkRecon As DevExpress.Xpf.Editors.CheckEdit
-    Friend WithEvents txtAcct1 As DevExpress.Xpf.Editors.TextEdit
-    Friend WithEvents txtBankDesc As DevExpress.Xpf.Editors.TextEdit
-    Friend WithEvents btnFind As System.Windows.Controls.Image
-    Friend WithEvents txtComment1 As DevExpress.Xpf.Editors.TextEdit
-    Friend WithEvents tbPosted As System.Windows.Controls.TextBlock
-    Friend WithEvents tbNotPosted As System.Windows.Controls.TextBlock
-    Friend WithEvents mnuDelete As System.Windows.Controls.MenuItem
-    Friend WithEvents colDocumentType As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAccountType As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents txtAccountName As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents btnAccountName As DevExpress.Xpf.Editors.Settings.ButtonEditSettings
-    Friend WithEvents colComment As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents txtTaxCode As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents btnTaxCode As DevExpress.Xpf.Editors.Settings.ButtonEditSettings
-    Friend WithEvents oTaxObject As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents TableView As DevExpress.Xpf.Grid.TableView
-    Friend WithEvents tbCredits As System.Windows.Controls.TextBlock
-    Friend WithEvents tbDebits As System.Windows.Controls.TextBlock
-    Friend WithEvents btnAutoMatch1 As System.Windows.Controls.Button
-    Friend WithEvents nudWitholdTax As DevExpress.Xpf.Editors.SpinEdit
-    Friend WithEvents lblDueExclVal As DevExpress.Xpf.Editors.TextEdit
-    Friend WithEvents lblTotalAmt As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents btnMatchAll As System.Windows.Controls.Button
-    Friend WithEvents btnUnMatchAll As System.Windows.Controls.Button
 
 #Region "EVENT - Withhold Tax Code - CHANGED"
     ''' <summary>

@@ -131,30 +131,6 @@ Partial Public Class ucBankManager
 
 #End Region
 
-#Region " Controls "
-    Friend WithEvents cboWTTaxCode As DevExpress.Xpf.Editors.ComboBoxEdit
-    Friend WithEvents cboWTTaxCodeHidden As DevExpress.Xpf.Editors.ComboBoxEdit
-    Friend WithEvents cmdChangeWT As DevExpress.Xpf.Editors.ButtonEdit
-    Friend WithEvents lblCustExchange As DevExpress.Xpf.LayoutControl.LayoutItem
-    Friend WithEvents cmdCustExchange As System.Windows.Controls.Image
-    Friend WithEvents colAID As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADTID As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAParentAccountName As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAAccountName As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAReference As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADocNumber As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADate As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAOrderNumber As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAOrigAmtExcl As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAOrigAmtIncl As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADueAmtExcl As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADueAmtIncl As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAWithholdingTax As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADiscAvail As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colADiscTaken As DevExpress.Xpf.Grid.GridColumn
-    Friend WithEvents colAReceiptAmount As DevExpress.Xpf.Grid.GridColumn
-#End Region
-
     Public Sub New()
         InitializeComponent()
     End Sub
