@@ -579,10 +579,10 @@ Public Class clFinancialReportPreview
 
 
             Dim objAccLg = New clAcctLegend(False, Nothing)
-            Dim liabilities = objAccLg.GetGLNumberFromTo(clAcctLegend.AccountClassIndexs.Liabilities)
+            Dim liabilities = objAccLg.GetGLNumberFromTo(clAcctLegend.AccountClassIndexs.Revenue)
 
             Dim objAccLg2 = New clAcctLegend(False, Nothing)
-            Dim Equity = objAccLg2.GetGLNumberFromTo(clAcctLegend.AccountClassIndexs.Equity)
+            Dim Equity = objAccLg2.GetGLNumberFromTo(clAcctLegend.AccountClassIndexs.Expense)
             Dim tbl1 As DataTable = objDal.ucRptFPBalSheetLoadQuery_1_2(PL_MaxDate, liabilities.GLNumberFrom, _
                                         liabilities.GLNumberTo, Equity.GLNumberFrom, Equity.GLNumberTo, IsCurrentYear, IsPreviousYear)
 

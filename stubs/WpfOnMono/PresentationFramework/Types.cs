@@ -228,6 +228,10 @@ namespace System.Windows.Controls.Primitives
     {
     }
 
+    public class StatusBarItem : global::System.Windows.Controls.ContentControl
+    {
+    }
+
     public class TextBoxBase : global::System.Windows.Controls.Control
     {
     }

@@ -25,6 +25,8 @@ namespace System.Windows
     {
         public bool Topmost { get; set; }
 
+        public string Title { get; set; }
+
         public void Hide()
         {
         }

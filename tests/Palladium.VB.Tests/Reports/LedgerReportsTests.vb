@@ -208,6 +208,26 @@ Namespace Reports
             End Using
         End Sub
 
+        ''' <summary>
+        ''' The journal entry's financial preview (winFinancialReportPreview: WPF, so its code is run as its
+        ''' LoadQuery runs it, with the window's segment filter made without its WPF constructor): a saved
+        ''' journal (RENT, not posted) is shown apart and on top of what is posted as at the date.
+        ''' </summary>
+        <Fact>
+        Public Sub FinancialPreviewAddsTheJournalToThePostedBalances()
+            CreatePostedSampleCompany("INSERT INTO tblJournalEntryDocREDT (strREName, intGLNumber, decDebits, decCredits) VALUES ('RENT', '6000', 400, 0), ('RENT', '1000', 0, 400)")
+            Dim filter As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(clFinancialReportPreview).Assembly.GetType("NorreLio.PalladiumEnterprise.ucRptSegmentFilter", True))
+            Activator.CreateInstance(GetType(clFinancialReportPreview), "TrialBalance", "", "RENT", #6/30/2026#, filter, False, False, 0L)
+            Dim table As DataTable = CType(filter.myDataSet, DataSet).Tables(0)
+            Assert.Equal({"1000|750.00|0.00|0.00|400.00|350.00|0.00", "2400|0.00|150.00|0.00|0.00|0.00|150.00", "4000|0.00|1000.00|0.00|0.00|0.00|1000.00", "6000|400.00|0.00|400.00|0.00|800.00|0.00"},
+                         Rows(table, "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "intGLNumber", "Debits", "Credits", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
+            Assert.Equal(Sum(table, "decSumDebit"), Sum(table, "decSumCredit"))
+            Activator.CreateInstance(GetType(clFinancialReportPreview), "Balancesheet", "", "RENT", #6/30/2026#, filter, False, False, 0L)
+            table = CType(filter.myDataSet, DataSet).Tables(0)
+            Assert.Equal({"2400|150.00|||150.00|0.00", "3100|600.00|||600.00|0.00", "1000|750.00|0.00|400.00|350.00|0.00"},
+                         Rows(table.Select("Balance <> 0 OR decJDebit <> 0 OR decJCredit <> 0").CopyToDataTable(), "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "Balance", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
+        End Sub
+
     End Class
 
 End Namespace

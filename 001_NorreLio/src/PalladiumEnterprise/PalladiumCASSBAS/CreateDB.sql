@@ -17421,7 +17421,8 @@ BEGIN
 END
 GO
 
--- Trial balance: account, description, balance (in the account's normal sign) and type.
+-- Trial balance: account, description, balance (in the account's normal sign) and type; the current
+-- earnings account is left out, as its income and expense accounts stand in the list (as frmRptTrialBal).
 CREATE PROCEDURE [dbo].[SPRptTrialBalLoadQuery_1]
     @optCurrentYear_IsChecked bit = 1,
     @optPreviousYear_IsChecked bit = 0,
@@ -17432,13 +17433,13 @@ BEGIN
     SET NOCOUNT ON;
     IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
     ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
     ELSE
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
 END
 GO
 
@@ -20188,7 +20189,9 @@ BEGIN
 END
 GO
 
--- The trial balance preview: what is posted up to the date, with the previewed journal's lines.
+-- The trial balance preview, which starts from the accounts' balances (SPRptTrialBalLoadQuery_1):
+-- what takes them back to the date (type 1: what is posted after it, and the previewed journal
+-- @SQlngJourId, turned round) and the previewed journal's lines (type 2).
 CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
     @SQAsAtDate datetime,
     @strGLNumber nvarchar(max) = NULL,
@@ -20199,8 +20202,24 @@ CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
 AS
 BEGIN
     SET NOCOUNT ON;
-    EXEC [dbo].[SPRptFPBalSheetLoadQuery_1_3] @SQAsAtDate = @SQAsAtDate, @strGLNumber = @strGLNumber, @strREName = @strREName, @SQlngJourId = @SQlngJourId,
-        @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear_IsChecked;
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decDebits] decimal(19,4), [decCredits] decimal(19,4), [decAmount] decimal(19,4), [intType] int);
+    IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, -SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] > @SQAsAtDate OR j.[lngJourID] = ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntLY] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, -SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] > @SQAsAtDate OR j.[lngJourID] = ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEnt] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntryDocREDT] WHERE [strREName] = @strREName;
+    SELECT [intGLNumber], CAST([decDebits] AS decimal(19,4)) AS [decDebits], CAST([decCredits] AS decimal(19,4)) AS [decCredits], CAST([decAmount] AS decimal(19,4)) AS [decAmount], [intType]
+    FROM #p
+    WHERE ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ','))
+    ORDER BY [intType], [intGLNumber];
 END
 GO
 
