@@ -228,6 +228,25 @@ Namespace Reports
                          Rows(table.Select("Balance <> 0 OR decJDebit <> 0 OR decJCredit <> 0").CopyToDataTable(), "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "Balance", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
         End Sub
 
+        <Fact>
+        Public Sub DocumentTransactionsListTheDocumentsOfThePeriod()
+            ' The sale and the rent as their documents keep them beside their journals (1 and 2).
+            CreatePostedSampleCompany(
+                "INSERT INTO tblInvoiceDoc (strInvDocID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, decTotal, bitHistoryTrans) VALUES ('INV1', '2026-06-10', '2026-06-10', 'Admin', 1, 'Cash Customer', 1150, 0)",
+                "INSERT INTO tblVendPay (strSource, dteSystemDate, dteJournalDate, strUserName, lngJourID, strVendName, decAmount, bitReversed, bitReversal) VALUES ('PAY1', '2026-06-10', '2026-06-10', 'Admin', 2, 'Acme Supplies', 400, 0, 0)")
+            Using frm As New frmRptDocTrans
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptDocTransSetup)(frm,
+                    Sub(setup)
+                        setup.optDocDate.Checked = True
+                        setup.dtpStart.Value = #6/1/2026#
+                        setup.dtpFinish.Value = #6/30/2026#
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arDocTrans)(frm, "aReport").DsDocTrans1.tblDocTrans
+                Assert.Equal({"Invoices|INV1|1|Cash Customer - Cash Customer|1150.00", "Payments|PAY1|2|Acme Supplies - Acme Supplies|400.00"},
+                             Rows(table, "{0}|{1}|{2}|{3}|{4:0.00}", "Source", "Document", "Journal", "CustVend Name", "Total"))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
