@@ -247,6 +247,26 @@ Namespace Reports
             End Using
         End Sub
 
+        <Fact>
+        Public Sub BudgetAnalysisTakesWhatIsSpentAndCommittedFromTheBudget()
+            ' June's budget for the expense account, an open order and an open requisition charging it.
+            CreatePostedSampleCompany(
+                "INSERT INTO tblAcctBudgets (intGLNumber, decPeriod5, decPeriod6) VALUES ('6000', 500, 1000)",
+                "INSERT INTO tblOrderDocP (strOrdPDocID, intDocType, bitCleared, dteJournalDate) VALUES ('PO1', 1, 0, '2026-06-12'), ('RQ1', 2, 0, '2026-06-13')",
+                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, decLineTotExc) VALUES ('PO1', 1, '6000', 200), ('RQ1', 1, '6000', 50)")
+            Using frm As New frmRptBudgetAnalysis
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptBudgetAnalysisSetup)(frm,
+                    Sub(setup)
+                        setup.dtpStart.Value = #6/1/2026#
+                        setup.dtpFinish.Value = #6/30/2026#
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arBudgetAnalysis)(frm, "aReport").DsBudgetAnalysis1.tblBudgetAnalysis
+                Assert.Equal({"6000|General Expenses|1000.00|400.00|200.00|400.00|50.00"},
+                             Rows(table, "{0}|{1}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "PartNumber", "Description", "Budget", "Spent", "Committed", "Available", "Required"))
+                Assert.Equal(LedgerBalance("6000"), CDec(table.Rows(0)("Spent")))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

@@ -21594,6 +21594,44 @@ BEGIN
 END
 GO
 
+-- The budget analysis (001 frmRptBudgetAnalysis), read by position: per account with a budget
+-- (tblAcctBudgets), its number and description, the budget of the periods the dates cover
+-- (counted from the financial year's start, as above), what is posted to it in them (spent), what
+-- open purchase orders commit to it (their lines name the account as the budget check above reads
+-- them), what is left (budget less spent and committed) and what open requisitions ask for.
+CREATE PROCEDURE [dbo].[prBudgetAnalysis_Select]
+    @periodStartDate datetime,
+    @periodEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @yearStart datetime = ISNULL((SELECT TOP 1 [dteYearStarts] FROM [dbo].[tblCompany]), @periodStartDate);
+    DECLARE @p1 int = DATEDIFF(month, @yearStart, @periodStartDate) + 1, @p2 int = DATEDIFF(month, @yearStart, @periodEndDate) + 1;
+    CREATE TABLE #b ([intGLNumber] nvarchar(50), [decBudget] decimal(19,4));
+    INSERT INTO #b SELECT [intGLNumber],
+        CASE WHEN 1 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod1], 0) ELSE 0 END + CASE WHEN 2 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod2], 0) ELSE 0 END
+        + CASE WHEN 3 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod3], 0) ELSE 0 END + CASE WHEN 4 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod4], 0) ELSE 0 END
+        + CASE WHEN 5 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod5], 0) ELSE 0 END + CASE WHEN 6 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod6], 0) ELSE 0 END
+        + CASE WHEN 7 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod7], 0) ELSE 0 END + CASE WHEN 8 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod8], 0) ELSE 0 END
+        + CASE WHEN 9 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod9], 0) ELSE 0 END + CASE WHEN 10 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod10], 0) ELSE 0 END
+        + CASE WHEN 11 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod11], 0) ELSE 0 END + CASE WHEN 12 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod12], 0) ELSE 0 END
+    FROM [dbo].[tblAcctBudgets];
+    CREATE TABLE #r ([intGLNumber] nvarchar(50), [decBudget] decimal(19,4), [decSpent] decimal(19,4), [decCommitted] decimal(19,4), [decRequired] decimal(19,4));
+    INSERT INTO #r SELECT b.[intGLNumber], b.[decBudget],
+        ISNULL((SELECT SUM(e.[decAmount]) FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+                WHERE e.[intGLNumber] = b.[intGLNumber] AND j.[dteJournalDate] >= @periodStartDate AND j.[dteJournalDate] <= @periodEndDate), 0),
+        ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+                WHERE d.[strPartNumber] = b.[intGLNumber] AND ISNULL(h.[bitCleared], 0) = 0 AND h.[intDocType] = 1 AND h.[dteJournalDate] >= @periodStartDate AND h.[dteJournalDate] <= @periodEndDate), 0),
+        ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+                WHERE d.[strPartNumber] = b.[intGLNumber] AND ISNULL(h.[bitCleared], 0) = 0 AND h.[intDocType] = 2 AND h.[dteJournalDate] >= @periodStartDate AND h.[dteJournalDate] <= @periodEndDate), 0)
+    FROM #b b;
+    SELECT r.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], CAST(r.[decBudget] AS decimal(19,4)) AS [decBudget], CAST(r.[decSpent] AS decimal(19,4)) AS [decSpent],
+        CAST(r.[decCommitted] AS decimal(19,4)) AS [decCommitted], CAST(r.[decBudget] - r.[decSpent] - r.[decCommitted] AS decimal(19,4)) AS [decAvailable], CAST(r.[decRequired] AS decimal(19,4)) AS [decRequired]
+    FROM #r r LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = r.[intGLNumber]
+    ORDER BY r.[intGLNumber];
+END
+GO
+
 -- The projects not yet completed: ProjNo, ProjName.
 CREATE PROCEDURE [dbo].[prGetActiveProjectsDataMain]
 AS
