@@ -226,6 +226,10 @@ Namespace Reports
             table = CType(filter.myDataSet, DataSet).Tables(0)
             Assert.Equal({"2400|150.00|||150.00|0.00", "3100|600.00|||600.00|0.00", "1000|750.00|0.00|400.00|350.00|0.00"},
                          Rows(table.Select("Balance <> 0 OR decJDebit <> 0 OR decJCredit <> 0").CopyToDataTable(), "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "Balance", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
+            Activator.CreateInstance(GetType(clFinancialReportPreview), "IncomeStatement", "", "RENT", #1/1/2026#, #6/30/2026#, filter, False, False, 0L)
+            table = CType(filter.myDataSet, DataSet).Tables(0)
+            ' Groups as arFinancialPreview titles them: 0 revenue, 2 other income, 1 cost of sales, 3 expenses.
+            Assert.Equal({"4000|0|1000.00|||1000.00", "4100|2|0.00|||0.00", "5000|1|0.00|||0.00", "6000|3|400.00|400.00|0.00|800.00"}, Rows(table, "{0}|{1}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "GroupSeq", "Balance", "decJDebit", "decJCredit", "decSumDebit"))
         End Sub
 
         <Fact>
