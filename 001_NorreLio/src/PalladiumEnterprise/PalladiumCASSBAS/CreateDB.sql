@@ -17421,7 +17421,8 @@ BEGIN
 END
 GO
 
--- Trial balance: account, description, balance (in the account's normal sign) and type.
+-- Trial balance: account, description, balance (in the account's normal sign) and type; the current
+-- earnings account is left out, as its income and expense accounts stand in the list (as frmRptTrialBal).
 CREATE PROCEDURE [dbo].[SPRptTrialBalLoadQuery_1]
     @optCurrentYear_IsChecked bit = 1,
     @optPreviousYear_IsChecked bit = 0,
@@ -17432,13 +17433,13 @@ BEGIN
     SET NOCOUNT ON;
     IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
     ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
     ELSE
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
 END
 GO
 
@@ -20188,7 +20189,9 @@ BEGIN
 END
 GO
 
--- The trial balance preview: what is posted up to the date, with the previewed journal's lines.
+-- The trial balance preview, which starts from the accounts' balances (SPRptTrialBalLoadQuery_1):
+-- what takes them back to the date (type 1: what is posted after it, and the previewed journal
+-- @SQlngJourId, turned round) and the previewed journal's lines (type 2).
 CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
     @SQAsAtDate datetime,
     @strGLNumber nvarchar(max) = NULL,
@@ -20199,8 +20202,24 @@ CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
 AS
 BEGIN
     SET NOCOUNT ON;
-    EXEC [dbo].[SPRptFPBalSheetLoadQuery_1_3] @SQAsAtDate = @SQAsAtDate, @strGLNumber = @strGLNumber, @strREName = @strREName, @SQlngJourId = @SQlngJourId,
-        @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear_IsChecked;
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decDebits] decimal(19,4), [decCredits] decimal(19,4), [decAmount] decimal(19,4), [intType] int);
+    IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, -SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] > @SQAsAtDate OR j.[lngJourID] = ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntLY] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, -SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] > @SQAsAtDate OR j.[lngJourID] = ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEnt] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntryDocREDT] WHERE [strREName] = @strREName;
+    SELECT [intGLNumber], CAST([decDebits] AS decimal(19,4)) AS [decDebits], CAST([decCredits] AS decimal(19,4)) AS [decCredits], CAST([decAmount] AS decimal(19,4)) AS [decAmount], [intType]
+    FROM #p
+    WHERE ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ','))
+    ORDER BY [intType], [intGLNumber];
 END
 GO
 
@@ -21572,6 +21591,44 @@ BEGIN
         CAST(ISNULL((SELECT SUM([decAmount]) FROM #c WHERE [dteJournalDate] >= @finYearStartDate AND [dteJournalDate] <= @periodEndDate), 0) AS decimal(19,4)) AS [yearToDateCommitment],
         ISNULL((SELECT TOP 1 [strDesc] FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @item), '') AS [description],
         CAST(NULL AS nvarchar(255)) AS [approvedBy];
+END
+GO
+
+-- The budget analysis (001 frmRptBudgetAnalysis), read by position: per account with a budget
+-- (tblAcctBudgets), its number and description, the budget of the periods the dates cover
+-- (counted from the financial year's start, as above), what is posted to it in them (spent), what
+-- open purchase orders commit to it (their lines name the account as the budget check above reads
+-- them), what is left (budget less spent and committed) and what open requisitions ask for.
+CREATE PROCEDURE [dbo].[prBudgetAnalysis_Select]
+    @periodStartDate datetime,
+    @periodEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @yearStart datetime = ISNULL((SELECT TOP 1 [dteYearStarts] FROM [dbo].[tblCompany]), @periodStartDate);
+    DECLARE @p1 int = DATEDIFF(month, @yearStart, @periodStartDate) + 1, @p2 int = DATEDIFF(month, @yearStart, @periodEndDate) + 1;
+    CREATE TABLE #b ([intGLNumber] nvarchar(50), [decBudget] decimal(19,4));
+    INSERT INTO #b SELECT [intGLNumber],
+        CASE WHEN 1 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod1], 0) ELSE 0 END + CASE WHEN 2 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod2], 0) ELSE 0 END
+        + CASE WHEN 3 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod3], 0) ELSE 0 END + CASE WHEN 4 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod4], 0) ELSE 0 END
+        + CASE WHEN 5 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod5], 0) ELSE 0 END + CASE WHEN 6 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod6], 0) ELSE 0 END
+        + CASE WHEN 7 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod7], 0) ELSE 0 END + CASE WHEN 8 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod8], 0) ELSE 0 END
+        + CASE WHEN 9 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod9], 0) ELSE 0 END + CASE WHEN 10 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod10], 0) ELSE 0 END
+        + CASE WHEN 11 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod11], 0) ELSE 0 END + CASE WHEN 12 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod12], 0) ELSE 0 END
+    FROM [dbo].[tblAcctBudgets];
+    CREATE TABLE #r ([intGLNumber] nvarchar(50), [decBudget] decimal(19,4), [decSpent] decimal(19,4), [decCommitted] decimal(19,4), [decRequired] decimal(19,4));
+    INSERT INTO #r SELECT b.[intGLNumber], b.[decBudget],
+        ISNULL((SELECT SUM(e.[decAmount]) FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+                WHERE e.[intGLNumber] = b.[intGLNumber] AND j.[dteJournalDate] >= @periodStartDate AND j.[dteJournalDate] <= @periodEndDate), 0),
+        ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+                WHERE d.[strPartNumber] = b.[intGLNumber] AND ISNULL(h.[bitCleared], 0) = 0 AND h.[intDocType] = 1 AND h.[dteJournalDate] >= @periodStartDate AND h.[dteJournalDate] <= @periodEndDate), 0),
+        ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+                WHERE d.[strPartNumber] = b.[intGLNumber] AND ISNULL(h.[bitCleared], 0) = 0 AND h.[intDocType] = 2 AND h.[dteJournalDate] >= @periodStartDate AND h.[dteJournalDate] <= @periodEndDate), 0)
+    FROM #b b;
+    SELECT r.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], CAST(r.[decBudget] AS decimal(19,4)) AS [decBudget], CAST(r.[decSpent] AS decimal(19,4)) AS [decSpent],
+        CAST(r.[decCommitted] AS decimal(19,4)) AS [decCommitted], CAST(r.[decBudget] - r.[decSpent] - r.[decCommitted] AS decimal(19,4)) AS [decAvailable], CAST(r.[decRequired] AS decimal(19,4)) AS [decRequired]
+    FROM #r r LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = r.[intGLNumber]
+    ORDER BY r.[intGLNumber];
 END
 GO
 
