@@ -3,7 +3,7 @@ Namespace NorreLio.PalladiumEnterprise
 ''' Data set of the customer sales statements (arCustStatSales): table tblCustomerStat, one row per
 ''' invoice line in the column order frmRptCustStatSales fills it (customer, description, date,
 ''' document, reference, item, item description, quantity, price, tax, amount, the five ageing
-''' bands, sales person, the customer the statement is for); tblPeriodAmt, the band totals and
+''' bands, currency, the customer the statement is for); tblPeriodAmt, the band totals and
 ''' total due; tblCustomers and tblCompany, filled with the customer's row and the company logo.
 ''' </summary>
 Public Class dsCustStatSales
@@ -26,7 +26,7 @@ Public Class dsCustStatSales
         For Each strName As String In {"Qty", "PriceEach", "Tax", "AmountTotal", "Current", "Period2", "Period3", "Period4", "Period5"}
             tblCustomerStat.Columns.Add(strName, GetType(Decimal))
         Next
-        tblCustomerStat.Columns.Add("SalesPerson", GetType(String))
+        tblCustomerStat.Columns.Add("Currency", GetType(String))
         tblCustomerStat.Columns.Add("strParentCust", GetType(String))
         Me.Tables.AddRange({tblCustomerStat, tblPeriodAmt, tblCustomers, tblCompany})
     End Sub

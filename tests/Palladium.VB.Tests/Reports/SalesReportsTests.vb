@@ -31,9 +31,9 @@ Namespace Reports
                 "('INV-000000011', 11, '2026-06-05', '2026-06-05', 'Administrator', 'Blue Bay Traders', 'PO 501', 150, 22.5, 172.5, 0, 'Anna', 0, NULL), " &
                 "('INV-000000012', 12, '2026-06-10', '2026-06-10', 'Administrator', 'Cash Customer', 'Counter', 20, 3, 23, 0, 'Ben', 0, NULL), " &
                 "('CN-000000001', 13, '2026-06-12', '2026-06-12', 'Administrator', 'Blue Bay Traders', 'Damaged', -20, -3, -23, 0, 'Anna', 0, 'DAMAGED')",
-                "INSERT INTO tblInvoiceDocDT (strInvDocID, intLineNo, strPartNumber, strPartDesc, decQty, decPriceEaExc, decLineTotExc, decLineTaxAmt, decCOGS, strSalesName, bitDiscountTax) VALUES " &
-                "('INV-000000011', 1, 'WIDGET', 'Widget', 3, 20, 60, 9, 30, 'Anna', 0), ('INV-000000011', 2, 'GADGET', 'Gadget', 2, 45, 90, 13.5, 50, 'Anna', 0), " &
-                "('INV-000000012', 1, 'WIDGET', 'Widget', 1, 20, 20, 3, 10, 'Ben', 0), ('CN-000000001', 1, 'WIDGET', 'Widget', -1, 20, -20, -3, -10, 'Anna', 0)"}
+                "INSERT INTO tblInvoiceDocDT (strInvDocID, intLineNo, strPartNumber, strPartDesc, decQty, decPriceEaExc, decLineTotExc, decLineTaxAmt, decPriceEaInc, decLineTotInc, decCOGS, strSalesName, bitDiscountTax) VALUES " &
+                "('INV-000000011', 1, 'WIDGET', 'Widget', 3, 20, 60, 9, 23, 69, 30, 'Anna', 0), ('INV-000000011', 2, 'GADGET', 'Gadget', 2, 45, 90, 13.5, 51.75, 103.5, 50, 'Anna', 0), " &
+                "('INV-000000012', 1, 'WIDGET', 'Widget', 1, 20, 20, 3, 23, 23, 10, 'Ben', 0), ('CN-000000001', 1, 'WIDGET', 'Widget', -1, 20, -20, -3, 23, -23, -10, 'Anna', 0)"}
             batches.AddRange(strExtraSql)
             ReceivablesPayablesReportsTests.CreateSample(server, batches.ToArray())
         End Sub
@@ -215,6 +215,31 @@ Namespace Reports
                     Using frm = Run(Of frmRptCustomerAccrual, frmRptCustomerAccrualSetup)(Sub(s) s.optByCustomer.Checked = True)
                         Dim rpt = ReportSetupRun.Field(Of arCustomerAccrualByCustomer)(frm, "aReport")
                         Assert.Equal({"DA-000000001 SO-000000022 WIDGET 2.00 40.00"}, Rows(rpt.DsCustomerAccrual1.Tables("tblCustomerAccrual"), "{0} {1} {2} {3:0.00} {4:0.00}", "DocNumber", "SONumber", "InvNumber", "Qty", "LineAmount"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub SalesStatementListsTheCustomersInvoiceLinesAged()
+            ' Blue Bay Traders' statement of sales for the year to 15 June: its three lines with tax,
+            ' all within 30 days, 149.50 due.
+            CreateSales()
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+                Try
+                    Using frm = Run(Of frmRptCustStatSales, frmRptCustStatSalesSetup)(
+                        Sub(s)
+                            s.optPreview.Checked = True
+                            s.lvwNames.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Blue Bay Traders").Selected = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCustStatSales)(frm, "aReport")
+                        Assert.Equal({"INV-000000011 WIDGET 69.00 69.00", "INV-000000011 GADGET 103.50 103.50", "CN-000000001 WIDGET -23.00 -23.00"},
+                                     Rows(rpt.DsCustStatSales1.Tables("tblCustomerStat"), "{0} {1} {2:0.00} {3:0.00}", "DocNumber", "InvItem", "AmountTotal", "Current"))
+                        Assert.Equal({"149.50 149.50"}, Rows(rpt.DsCustStatSales1.Tables("tblPeriodAmt"), "{0:0.00} {1:0.00}", "Current", "Total"))
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
