@@ -23331,6 +23331,84 @@ BEGIN
 END
 GO
 
+-- ===================== Customer statements, open items (001 frmRptCustStatements, "outstanding up to date") =====================
+-- The statement lines of @SQCustID (with the customers under it when it prints as a consolidated
+-- national account, intNAPrintMethod = @SQConsolidated) as at @SQAsAt: every posting (tblCustTransDT,
+-- not reversed, not of type @SQintTransType) of each document still owing on @SQAsAt or settled by a
+-- posting after @SQPaidIn; receipts to sales orders count as in the brought-forward statement, and with
+-- @SQOpenSalesOrder the open sales orders themselves. Read by position: reference, document, date,
+-- due date, the document's type, the posting's type, the document's ID, amount, the document's date,
+-- sales person, the amount aged into five columns (not yet due; overdue less than @SQPeriod1 days,
+-- less than @SQPeriod2, less than @SQPeriod3, and more; with @SQUseCalAge by calendar month of the
+-- document's date instead: this month, one, two, three, four or more back; with @SQShowDoc the
+-- document's date is aged against @SQAsAtCriteria), what the document still owes, account and its
+-- description.
+CREATE PROCEDURE [dbo].[GetCustomerStatements]
+    @SQCustID nvarchar(255),
+    @SQAsAt datetime,
+    @SQPaidIn datetime,
+    @SQConsolidated int = 1,
+    @SQintTransType int = 5,
+    @SQOpenSalesOrder bit = 0,
+    @SQUseCalAge bit = 0,
+    @SQShowDoc bit = 0,
+    @SQAsAtCriteria datetime = NULL,
+    @SQPeriod1 int = 30,
+    @SQPeriod2 int = 60,
+    @SQPeriod3 int = 90
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @To datetime = DATEADD(day, 1, CAST(@SQAsAt AS date));
+    WITH k AS (
+        SELECT c.[strCustName], ISNULL(c.[strCustDesc], '') AS [strCustDesc] FROM [dbo].[tblCustomers] c
+        WHERE c.[strCustName] = @SQCustID
+           OR c.[strParentCust] IN (SELECT p.[strCustName] FROM [dbo].[tblCustomers] p WHERE p.[strCustName] = @SQCustID AND p.[intNAPrintMethod] = @SQConsolidated)
+    ), l AS (
+        SELECT t.[lngCustTrID], d.[lngID], t.[strCustName], t.[intTransType] AS [intDocType], ISNULL(d.[intTransType], t.[intTransType]) AS [intTransType],
+            d.[dteJournalDate], t.[dteJournalDate] AS [dteDocDate], ISNULL(t.[dteDueDate], t.[dteJournalDate]) AS [dteDueDate],
+            CASE WHEN d.[lngCustPayID] IS NULL THEN ISNULL(t.[strInvDepNumber], '') ELSE ISNULL(r.[strComment], '') END AS [strReference],
+            CASE WHEN d.[lngCustPayID] IS NULL THEN ISNULL(t.[strInvDocID], ISNULL(t.[strOrdDocID], '')) ELSE ISNULL(r.[strSource], '') END AS [strDocument],
+            CAST(CASE WHEN ISNULL(d.[bitIsForeign], 0) = 1 THEN ISNULL(d.[decAmountF], 0) ELSE ISNULL(d.[decAmount], 0) END AS decimal(19,4)) AS [decAmount],
+            ISNULL((SELECT TOP 1 i.[strSalesName] FROM [dbo].[tblInvoiceDoc] i WHERE i.[strInvDocID] = t.[strInvDocID]), '') AS [strSalesName]
+        FROM [dbo].[tblCustTrans] t
+        INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+        LEFT JOIN [dbo].[tblCustPay] r ON r.[lngCustPayID] = d.[lngCustPayID]
+        WHERE t.[strCustName] IN (SELECT [strCustName] FROM k) AND ISNULL(d.[bitReversed], 0) = 0 AND d.[dteJournalDate] < @To
+          AND ISNULL(d.[intTransType], t.[intTransType]) <> ISNULL(@SQintTransType, -1)
+          AND (t.[strOrdDocID] IS NULL OR t.[strInvDocID] IS NOT NULL OR d.[lngCustPayID] IS NOT NULL)
+    ), o AS (
+        SELECT [lngCustTrID], SUM([decAmount]) AS [decOwing], MAX([dteJournalDate]) AS [dteLast] FROM l GROUP BY [lngCustTrID]
+    ), x AS (
+        SELECT l.[strReference], l.[strDocument], l.[dteJournalDate], l.[dteDueDate], l.[intDocType], l.[intTransType], l.[lngCustTrID], l.[decAmount], l.[dteDocDate], l.[strSalesName],
+            o.[decOwing], l.[strCustName], l.[lngID]
+        FROM l INNER JOIN o ON o.[lngCustTrID] = l.[lngCustTrID]
+        WHERE o.[decOwing] <> 0 OR o.[dteLast] > @SQPaidIn
+        UNION ALL
+        SELECT ISNULL(s.[strReference], ''), s.[strOrdDocID], s.[dteJournalDate], ISNULL(s.[dteRequired], s.[dteJournalDate]), 1, 1, CAST(0 AS bigint),
+            CAST(CASE WHEN ISNULL(s.[bitIsForeign], 0) = 1 THEN ISNULL(s.[decTotalF], 0) ELSE ISNULL(s.[decTotal], 0) END AS decimal(19,4)), s.[dteJournalDate], ISNULL(s.[strSalesName], ''),
+            CAST(CASE WHEN ISNULL(s.[bitIsForeign], 0) = 1 THEN ISNULL(s.[decTotalF], 0) ELSE ISNULL(s.[decTotal], 0) END AS decimal(19,4)), s.[strCustName], CAST(0 AS bigint)
+        FROM [dbo].[tblOrderDoc] s
+        WHERE ISNULL(@SQOpenSalesOrder, 0) = 1 AND s.[intDocType] = 1 AND ISNULL(s.[bitCleared], 0) = 0 AND s.[dteJournalDate] < @To AND s.[strCustName] IN (SELECT [strCustName] FROM k)
+    ), a AS (
+        SELECT x.*,
+            CASE WHEN ISNULL(@SQUseCalAge, 0) = 1 THEN -1 ELSE DATEDIFF(day, CASE WHEN ISNULL(@SQShowDoc, 0) = 1 THEN x.[dteDocDate] ELSE x.[dteDueDate] END,
+                CASE WHEN ISNULL(@SQShowDoc, 0) = 1 THEN ISNULL(@SQAsAtCriteria, @SQAsAt) ELSE @SQAsAt END) END AS [intDays],
+            CASE WHEN ISNULL(@SQUseCalAge, 0) = 1 THEN DATEDIFF(month, x.[dteDocDate], @SQAsAt) ELSE -1 END AS [intMonths]
+        FROM x
+    )
+    SELECT a.[strReference], a.[strDocument], a.[dteJournalDate], a.[dteDueDate], a.[intDocType], a.[intTransType], a.[lngCustTrID], a.[decAmount], a.[dteDocDate], a.[strSalesName],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] <= 0) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] < 0) THEN a.[decAmount] ELSE 0 END AS [decCurrent],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] = 1) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= 0 AND a.[intDays] < @SQPeriod1) THEN a.[decAmount] ELSE 0 END AS [decPeriod2],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] = 2) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= @SQPeriod1 AND a.[intDays] < @SQPeriod2) THEN a.[decAmount] ELSE 0 END AS [decPeriod3],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] = 3) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= @SQPeriod2 AND a.[intDays] < @SQPeriod3) THEN a.[decAmount] ELSE 0 END AS [decPeriod4],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] >= 4) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= @SQPeriod3) THEN a.[decAmount] ELSE 0 END AS [decPeriod5],
+        a.[decOwing], a.[strCustName], k.[strCustDesc]
+    FROM a INNER JOIN k ON k.[strCustName] = a.[strCustName]
+    ORDER BY a.[strCustName], a.[dteJournalDate], a.[intTransType], a.[strDocument], a.[lngID];
+END
+GO
+
 -- ===================== Bulk requests for quotation report (001 frmRptBulkRFQ) =====================
 -- The RFQ lines from @SQStart to @SQEnd, read by position: document, date, required date, user,
 -- reference, line, part, description, quantity, vendor, approved, currency, price each, discount %,
