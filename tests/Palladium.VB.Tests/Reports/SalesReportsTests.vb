@@ -23,9 +23,9 @@ Namespace Reports
         End Sub
 
         Private Sub CreateSales(ParamArray strExtraSql() As String)
-            ' The setups list only customers of a category open to the user, as the customer form files them.
+            ' The customers as the customer form files them: in a category (the setups list only customers of a category open to the user), with a fax number (blank).
             Dim batches As New List(Of String) From {
-                "UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
+                "UPDATE tblCustomers SET strCustCategory = 'GENERAL', strFax = ''",
                 "INSERT INTO tblSalesPersons (strSalesName, bitInactive, bitIsWorkshopTechnician) VALUES ('Anna', 0, 0), ('Ben', 0, 0)",
                 "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, bitHistoryTrans, strSalesName, decDiscAmt, strCNReasonCode) VALUES " &
                 "('INV-000000011', 11, '2026-06-05', '2026-06-05', 'Administrator', 'Blue Bay Traders', 'PO 501', 150, 22.5, 172.5, 0, 'Anna', 0, NULL), " &
@@ -240,6 +240,40 @@ Namespace Reports
                         Assert.Equal({"INV-000000011 WIDGET 69.00 69.00", "INV-000000011 GADGET 103.50 103.50", "CN-000000001 WIDGET -23.00 -23.00"},
                                      Rows(rpt.DsCustStatSales1.Tables("tblCustomerStat"), "{0} {1} {2:0.00} {3:0.00}", "DocNumber", "InvItem", "AmountTotal", "Current"))
                         Assert.Equal({"149.50 149.50"}, Rows(rpt.DsCustStatSales1.Tables("tblPeriodAmt"), "{0:0.00} {1:0.00}", "Current", "Total"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub SalesTrendsCompareTheYearToDateWithLastYears()
+            ' The Cash Customer bought for 100.00 in June last year: its sales to date fell, Blue
+            ' Bay Traders' rose.
+            CreateSales(
+                "INSERT INTO tblInvoiceDoc (strInvDocID, dteJournalDate, strCustName, decSubTotal, decVAT, decTotal, bitHistoryTrans) VALUES ('INV-000000001', '2025-06-10', 'Cash Customer', 87, 13, 100, 0)")
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteLYEnded = #12/31/2025#
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    ' Summary format, decreased sales: the Cash Customer's months, and its sales
+                    ' against all customers' over the two years.
+                    Using frm = Run(Of frmRptSalesTrendsC, frmRptSalesTrendsCSet)(Sub(s) s.optDYTD.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arSalesTrendsCa)(frm, "aReport")
+                        Assert.Equal({"Cash Customer Jun, 2025 100.00", "Cash Customer Jun, 2026 23.00"}, Rows(rpt.DsSalesTrendsC1.Tables("tblSalesTrendsC"), "{0} {1} {2:0.00}", "Customer", "Month", "Sales"))
+                        Assert.Equal({"Cash Customer 272.50 123.00"}, Rows(rpt.DsSalesTrendsC1.Tables("tblTotalSales"), "{0} {1:0.00} {2:0.00}", "Customer", "TotalSales", "CustomerSales"))
+                        Assert.True(frm.Viewer1.Document.Pages.Count > 0)
+                    End Using
+                    ' List format, increased sales: Blue Bay Traders with its last sale.
+                    Using frm = Run(Of frmRptSalesTrendsC, frmRptSalesTrendsCSet)(
+                        Sub(s)
+                            s.optIYTD.Checked = True
+                            s.optFormatR.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arSalesTrendsR)(frm, "aReportR")
+                        Assert.Equal({"Blue Bay Traders Blue Bay Traders 2026-06-12 149.50"}, Rows(rpt.DsSalesTrendsR1.Tables("tblSalesTrendsR"), "{0} {1:yyyy-MM-dd} {2:0.00}", "Customer", "DateLastSale", "SalesCYPY"))
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
