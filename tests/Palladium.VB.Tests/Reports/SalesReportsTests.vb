@@ -178,11 +178,13 @@ Namespace Reports
         End Sub
 
         <Fact>
-        Public Sub OpenQuotesCreditNotesAndAccrualsListTheirDocuments()
+        Public Sub OpenQuotesCreditNotesAccrualsAndUnassignedSalesListTheirDocuments()
             ' QU-000000031, Anna's open quote to Blue Bay Traders (100.00 + 15.00 tax), and
             ' DA-000000001, a delivery of 3 widgets (60.00) on SO-000000022 of which 2 are not yet
-            ' invoiced: 40.00 is accrued.
+            ' invoiced: 40.00 is accrued; INV-000000014 to the Cash Customer was filed without a
+            ' sales person.
             CreateSales(
+                "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, decTotal, bitHistoryTrans, bitReserved) VALUES ('INV-000000014', 14, '2026-06-14', '2026-06-14', 'Administrator', 'Cash Customer', 11.5, 0, 0)",
                 "INSERT INTO tblCreditNoteReasons (strCNReasonCode, strCNReasonDesc, bitInactive) VALUES ('DAMAGED', 'Damaged in transit', 0)",
                 "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, strReference, dteJournalDate, bitIsForeign, decSubTotal, decVAT, decTotal, decSubTotalF, decVATF, decTotalF, strCurrency, strSalesName) VALUES " &
                 "('QU-000000031', 2, 0, 'Blue Bay Traders', 'Tender 9', '2026-06-04', 0, 100, 15, 115, 0, 0, 0, 'ZAR', 'Anna')",
@@ -215,6 +217,10 @@ Namespace Reports
                     Using frm = Run(Of frmRptCustomerAccrual, frmRptCustomerAccrualSetup)(Sub(s) s.optByCustomer.Checked = True)
                         Dim rpt = ReportSetupRun.Field(Of arCustomerAccrualByCustomer)(frm, "aReport")
                         Assert.Equal({"DA-000000001 SO-000000022 WIDGET 2.00 40.00"}, Rows(rpt.DsCustomerAccrual1.Tables("tblCustomerAccrual"), "{0} {1} {2} {3:0.00} {4:0.00}", "DocNumber", "SONumber", "InvNumber", "Qty", "LineAmount"))
+                    End Using
+                    Using frm = Run(Of frmRptPersonsMiss, frmRptPersonsMissSet)(Sub(s) Return)
+                        Dim rpt = ReportSetupRun.Field(Of arPersonsMiss)(frm, "aReport")
+                        Assert.Equal({"INV-000000014 Cash Customer Cash Customer 11.50"}, Rows(rpt.DsPersonsMiss1.Tables("tblPersonsMiss"), "{0} {1} {2:0.00}", "Invoice", "Customer Name", "Total"))
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
