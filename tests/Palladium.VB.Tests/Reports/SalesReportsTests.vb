@@ -23,9 +23,9 @@ Namespace Reports
         End Sub
 
         Private Sub CreateSales(ParamArray strExtraSql() As String)
-            ' The customers as the customer form files them: in a category (the setups list only customers of a category open to the user), with a fax number (blank).
+            ' The customers as the customer form files them: in a category (the setups list only customers of a category open to the user), with a fax number and an order statement address (blank).
             Dim batches As New List(Of String) From {
-                "UPDATE tblCustomers SET strCustCategory = 'GENERAL', strFax = ''",
+                "UPDATE tblCustomers SET strCustCategory = 'GENERAL', strFax = '', strEmailOso = ''",
                 "INSERT INTO tblSalesPersons (strSalesName, bitInactive, bitIsWorkshopTechnician) VALUES ('Anna', 0, 0), ('Ben', 0, 0)",
                 "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, bitHistoryTrans, strSalesName, decDiscAmt, strCNReasonCode) VALUES " &
                 "('INV-000000011', 11, '2026-06-05', '2026-06-05', 'Administrator', 'Blue Bay Traders', 'PO 501', 150, 22.5, 172.5, 0, 'Anna', 0, NULL), " &
@@ -280,6 +280,33 @@ Namespace Reports
                         End Sub)
                         Dim rpt = ReportSetupRun.Field(Of arSalesTrendsR)(frm, "aReportR")
                         Assert.Equal({"Blue Bay Traders Blue Bay Traders 2026-06-12 149.50"}, Rows(rpt.DsSalesTrendsR1.Tables("tblSalesTrendsR"), "{0} {1:yyyy-MM-dd} {2:0.00}", "Customer", "DateLastSale", "SalesCYPY"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OpenOrderStatementShowsWhatIsStillToInvoice()
+            ' SO-000000023 to Blue Bay Traders (230.00): 2 of its 4 widgets (115.00) and both its
+            ' gadgets (115.00) are still to deliver, so 172.50 is outstanding.
+            CreateSales(
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, strReference, strAddInfo, dteJournalDate, dteRequired, decSubTotal, decTotal) VALUES " &
+                "('SO-000000023', 1, 0, 'Blue Bay Traders', 'PO 502', '', '2026-06-09', '2026-06-30', 200, 230)",
+                "INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strPartDesc, decQty, decQtyRemaining, decLineTotExc, decLineTotInc, decLineDiscAmt, decLineTaxAmt) VALUES " &
+                "('SO-000000023', 1, 'WIDGET', 'Widget', 4, 2, 100, 115, 0, 15), ('SO-000000023', 2, 'GADGET', 'Gadget', 2, 2, 100, 115, 0, 15)")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = Run(Of frmRptEmailPendingSO, frmRptEmailPendingSOSetup)(
+                        Sub(s)
+                            s.optSummary.Checked = True
+                            s.optPreview.Checked = True
+                            s.lvwNames.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Blue Bay Traders").Selected = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCustStatOrdersSummary)(frm, "aReport")
+                        Assert.Equal({"SO-000000023 230.00 57.50 172.50"}, Rows(rpt.DsSalesOrdersSUM1.Tables("SalesOrdersSUM"), "{0} {1:0.00} {2:0.00} {3:0.00}", "strOrdDocID", "decTotal", "decInvoiced", "decOutstanding"))
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
