@@ -314,6 +314,30 @@ Namespace Reports
             End Using
         End Sub
 
+        <Fact>
+        Public Sub RebateStatementsRunUpToTheCrystalLoad()
+            ' Blue Bay Traders earned rebates of 15.00 and 10.00 on the customers it sponsors; the
+            ' Cash Customer none, so the setup leaves it out. The run stops at the .rpt (none came).
+            ' The statement's customer table wants every column the customer form files.
+            Dim strBlank() As String = {"strCK", "strContact", "strNotes", "strEmailInv", "strEmailStat"}.Concat(Enumerable.Range(1, 12).Select(Function(i) "strField" & i)).ToArray()
+            Dim strZero() As String = {"decBalDue", "decYTDPurch", "decOpenOrders", "bitCreditCtrl", "bitCreditHold", "decIntRate", "decBalDueF", "decYTDPurchF", "decOpenOrdersF", "decTradeDiscPerc"}
+            CreateSales("INSERT INTO rbtmlm (csponsor, nsalesdisc) VALUES ('Blue Bay Traders', 15), ('Blue Bay Traders', 10), ('Cash Customer', 0)",
+                "UPDATE tblCustomers SET dteUpdated = ISNULL(dteUpdated, '2026-01-01'), uID = ISNULL(uID, NEWID()), " &
+                String.Join(", ", strBlank.Select(Function(c) c & " = ISNULL(" & c & ", '')").Concat(strZero.Select(Function(c) c & " = ISNULL(" & c & ", 0)"))))
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+                Try
+                    Dim strListed() As String = Nothing
+                    Using frm = Run(Of frmRptCustMLM, frmRptCustMLMSetup)(Sub(s) strListed = s.lvwNames.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(3).Text).ToArray(), "Load report failed. The report resource NorreLio.PalladiumEnterprise.crCustMLM.rpt is not in App.")
+                        Assert.Equal({"Blue Bay Traders 25.0000"}, strListed)
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

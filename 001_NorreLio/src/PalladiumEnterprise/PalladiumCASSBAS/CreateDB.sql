@@ -1355,6 +1355,33 @@ CREATE TABLE [dbo].[tblCustomerExclCommission] (
 )
 GO
 
+-- Customer rebate statements (001 frmRptCustMLM): the rebate lines of each sponsoring customer
+-- (rbtmlm: the sponsor and the sales discount earned) and the rebate scales (ardisc, the columns of
+-- dsCustMLM's ardisc: status, sales from and to, rebate, personal sales, share and amount of the
+-- business, active and recruited counts, recruiting period, status name).
+CREATE TABLE [dbo].[rbtmlm] (
+    [csponsor] nvarchar(255) NULL,
+    [nsalesdisc] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ardisc] (
+    [cstatus] nvarchar(50) NULL,
+    [cstatus1] nvarchar(50) NULL,
+    [nSalFrom] decimal(19,4) NULL,
+    [nSalTo] decimal(19,4) NULL,
+    [nRebate] decimal(19,4) NULL,
+    [nPSales] decimal(19,4) NULL,
+    [nPcntBA] decimal(19,4) NULL,
+    [nBA] decimal(19,4) NULL,
+    [nActive] decimal(19,4) NULL,
+    [nRecruit] decimal(19,4) NULL,
+    [dFRecruit] datetime NULL,
+    [dTRecruit] datetime NULL,
+    [cStatName] nvarchar(100) NULL
+)
+GO
+
 CREATE TABLE [dbo].[tblAccountsSec] (
     [intGLNumber] nvarchar(50) NOT NULL,
     [strUserName] nvarchar(100) NOT NULL,
