@@ -23,17 +23,17 @@ Namespace Reports
         End Sub
 
         Private Sub CreateSales(ParamArray strExtraSql() As String)
-            ' The setups list only customers of a category open to the user, as the customer form files them.
+            ' The customers as the customer form files them: in a category (the setups list only customers of a category open to the user), with a fax number and an order statement address (blank).
             Dim batches As New List(Of String) From {
-                "UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
+                "UPDATE tblCustomers SET strCustCategory = 'GENERAL', strFax = '', strEmailOso = ''",
                 "INSERT INTO tblSalesPersons (strSalesName, bitInactive, bitIsWorkshopTechnician) VALUES ('Anna', 0, 0), ('Ben', 0, 0)",
                 "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, strReference, decSubTotal, decVAT, decTotal, bitHistoryTrans, strSalesName, decDiscAmt, strCNReasonCode) VALUES " &
                 "('INV-000000011', 11, '2026-06-05', '2026-06-05', 'Administrator', 'Blue Bay Traders', 'PO 501', 150, 22.5, 172.5, 0, 'Anna', 0, NULL), " &
                 "('INV-000000012', 12, '2026-06-10', '2026-06-10', 'Administrator', 'Cash Customer', 'Counter', 20, 3, 23, 0, 'Ben', 0, NULL), " &
                 "('CN-000000001', 13, '2026-06-12', '2026-06-12', 'Administrator', 'Blue Bay Traders', 'Damaged', -20, -3, -23, 0, 'Anna', 0, 'DAMAGED')",
-                "INSERT INTO tblInvoiceDocDT (strInvDocID, intLineNo, strPartNumber, strPartDesc, decQty, decPriceEaExc, decLineTotExc, decLineTaxAmt, decCOGS, strSalesName, bitDiscountTax) VALUES " &
-                "('INV-000000011', 1, 'WIDGET', 'Widget', 3, 20, 60, 9, 30, 'Anna', 0), ('INV-000000011', 2, 'GADGET', 'Gadget', 2, 45, 90, 13.5, 50, 'Anna', 0), " &
-                "('INV-000000012', 1, 'WIDGET', 'Widget', 1, 20, 20, 3, 10, 'Ben', 0), ('CN-000000001', 1, 'WIDGET', 'Widget', -1, 20, -20, -3, -10, 'Anna', 0)"}
+                "INSERT INTO tblInvoiceDocDT (strInvDocID, intLineNo, strPartNumber, strPartDesc, decQty, decPriceEaExc, decLineTotExc, decLineTaxAmt, decPriceEaInc, decLineTotInc, decCOGS, strSalesName, bitDiscountTax) VALUES " &
+                "('INV-000000011', 1, 'WIDGET', 'Widget', 3, 20, 60, 9, 23, 69, 30, 'Anna', 0), ('INV-000000011', 2, 'GADGET', 'Gadget', 2, 45, 90, 13.5, 51.75, 103.5, 50, 'Anna', 0), " &
+                "('INV-000000012', 1, 'WIDGET', 'Widget', 1, 20, 20, 3, 23, 23, 10, 'Ben', 0), ('CN-000000001', 1, 'WIDGET', 'Widget', -1, 20, -20, -3, 23, -23, -10, 'Anna', 0)"}
             batches.AddRange(strExtraSql)
             ReceivablesPayablesReportsTests.CreateSample(server, batches.ToArray())
         End Sub
@@ -178,11 +178,13 @@ Namespace Reports
         End Sub
 
         <Fact>
-        Public Sub OpenQuotesCreditNotesAndAccrualsListTheirDocuments()
+        Public Sub OpenQuotesCreditNotesAccrualsAndUnassignedSalesListTheirDocuments()
             ' QU-000000031, Anna's open quote to Blue Bay Traders (100.00 + 15.00 tax), and
             ' DA-000000001, a delivery of 3 widgets (60.00) on SO-000000022 of which 2 are not yet
-            ' invoiced: 40.00 is accrued.
+            ' invoiced: 40.00 is accrued; INV-000000014 to the Cash Customer was filed without a
+            ' sales person.
             CreateSales(
+                "INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strCustName, decTotal, bitHistoryTrans, bitReserved) VALUES ('INV-000000014', 14, '2026-06-14', '2026-06-14', 'Administrator', 'Cash Customer', 11.5, 0, 0)",
                 "INSERT INTO tblCreditNoteReasons (strCNReasonCode, strCNReasonDesc, bitInactive) VALUES ('DAMAGED', 'Damaged in transit', 0)",
                 "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, strReference, dteJournalDate, bitIsForeign, decSubTotal, decVAT, decTotal, decSubTotalF, decVATF, decTotalF, strCurrency, strSalesName) VALUES " &
                 "('QU-000000031', 2, 0, 'Blue Bay Traders', 'Tender 9', '2026-06-04', 0, 100, 15, 115, 0, 0, 0, 'ZAR', 'Anna')",
@@ -215,6 +217,120 @@ Namespace Reports
                     Using frm = Run(Of frmRptCustomerAccrual, frmRptCustomerAccrualSetup)(Sub(s) s.optByCustomer.Checked = True)
                         Dim rpt = ReportSetupRun.Field(Of arCustomerAccrualByCustomer)(frm, "aReport")
                         Assert.Equal({"DA-000000001 SO-000000022 WIDGET 2.00 40.00"}, Rows(rpt.DsCustomerAccrual1.Tables("tblCustomerAccrual"), "{0} {1} {2} {3:0.00} {4:0.00}", "DocNumber", "SONumber", "InvNumber", "Qty", "LineAmount"))
+                    End Using
+                    Using frm = Run(Of frmRptPersonsMiss, frmRptPersonsMissSet)(Sub(s) Return)
+                        Dim rpt = ReportSetupRun.Field(Of arPersonsMiss)(frm, "aReport")
+                        Assert.Equal({"INV-000000014 Cash Customer Cash Customer 11.50"}, Rows(rpt.DsPersonsMiss1.Tables("tblPersonsMiss"), "{0} {1} {2:0.00}", "Invoice", "Customer Name", "Total"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub SalesStatementListsTheCustomersInvoiceLinesAged()
+            ' Blue Bay Traders' statement of sales for the year to 15 June: its three lines with tax,
+            ' all within 30 days, 149.50 due.
+            CreateSales()
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+                Try
+                    Using frm = Run(Of frmRptCustStatSales, frmRptCustStatSalesSetup)(
+                        Sub(s)
+                            s.optPreview.Checked = True
+                            s.lvwNames.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Blue Bay Traders").Selected = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCustStatSales)(frm, "aReport")
+                        Assert.Equal({"INV-000000011 WIDGET 69.00 69.00", "INV-000000011 GADGET 103.50 103.50", "CN-000000001 WIDGET -23.00 -23.00"},
+                                     Rows(rpt.DsCustStatSales1.Tables("tblCustomerStat"), "{0} {1} {2:0.00} {3:0.00}", "DocNumber", "InvItem", "AmountTotal", "Current"))
+                        Assert.Equal({"149.50 149.50"}, Rows(rpt.DsCustStatSales1.Tables("tblPeriodAmt"), "{0:0.00} {1:0.00}", "Current", "Total"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub SalesTrendsCompareTheYearToDateWithLastYears()
+            ' The Cash Customer bought for 100.00 in June last year: its sales to date fell, Blue
+            ' Bay Traders' rose.
+            CreateSales(
+                "INSERT INTO tblInvoiceDoc (strInvDocID, dteJournalDate, strCustName, decSubTotal, decVAT, decTotal, bitHistoryTrans) VALUES ('INV-000000001', '2025-06-10', 'Cash Customer', 87, 13, 100, 0)")
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteLYEnded = #12/31/2025#
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    ' Summary format, decreased sales: the Cash Customer's months, and its sales
+                    ' against all customers' over the two years.
+                    Using frm = Run(Of frmRptSalesTrendsC, frmRptSalesTrendsCSet)(Sub(s) s.optDYTD.Checked = True)
+                        Dim rpt = ReportSetupRun.Field(Of arSalesTrendsCa)(frm, "aReport")
+                        Assert.Equal({"Cash Customer Jun, 2025 100.00", "Cash Customer Jun, 2026 23.00"}, Rows(rpt.DsSalesTrendsC1.Tables("tblSalesTrendsC"), "{0} {1} {2:0.00}", "Customer", "Month", "Sales"))
+                        Assert.Equal({"Cash Customer 272.50 123.00"}, Rows(rpt.DsSalesTrendsC1.Tables("tblTotalSales"), "{0} {1:0.00} {2:0.00}", "Customer", "TotalSales", "CustomerSales"))
+                        Assert.True(frm.Viewer1.Document.Pages.Count > 0)
+                    End Using
+                    ' List format, increased sales: Blue Bay Traders with its last sale.
+                    Using frm = Run(Of frmRptSalesTrendsC, frmRptSalesTrendsCSet)(
+                        Sub(s)
+                            s.optIYTD.Checked = True
+                            s.optFormatR.Checked = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arSalesTrendsR)(frm, "aReportR")
+                        Assert.Equal({"Blue Bay Traders Blue Bay Traders 2026-06-12 149.50"}, Rows(rpt.DsSalesTrendsR1.Tables("tblSalesTrendsR"), "{0} {1:yyyy-MM-dd} {2:0.00}", "Customer", "DateLastSale", "SalesCYPY"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OpenOrderStatementShowsWhatIsStillToInvoice()
+            ' SO-000000023 to Blue Bay Traders (230.00): 2 of its 4 widgets (115.00) and both its
+            ' gadgets (115.00) are still to deliver, so 172.50 is outstanding.
+            CreateSales(
+                "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, strReference, strAddInfo, dteJournalDate, dteRequired, decSubTotal, decTotal) VALUES " &
+                "('SO-000000023', 1, 0, 'Blue Bay Traders', 'PO 502', '', '2026-06-09', '2026-06-30', 200, 230)",
+                "INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strPartDesc, decQty, decQtyRemaining, decLineTotExc, decLineTotInc, decLineDiscAmt, decLineTaxAmt) VALUES " &
+                "('SO-000000023', 1, 'WIDGET', 'Widget', 4, 2, 100, 115, 0, 15), ('SO-000000023', 2, 'GADGET', 'Gadget', 2, 2, 100, 115, 0, 15)")
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = Run(Of frmRptEmailPendingSO, frmRptEmailPendingSOSetup)(
+                        Sub(s)
+                            s.optSummary.Checked = True
+                            s.optPreview.Checked = True
+                            s.lvwNames.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Blue Bay Traders").Selected = True
+                        End Sub)
+                        Dim rpt = ReportSetupRun.Field(Of arCustStatOrdersSummary)(frm, "aReport")
+                        Assert.Equal({"SO-000000023 230.00 57.50 172.50"}, Rows(rpt.DsSalesOrdersSUM1.Tables("SalesOrdersSUM"), "{0} {1:0.00} {2:0.00} {3:0.00}", "strOrdDocID", "decTotal", "decInvoiced", "decOutstanding"))
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub RebateStatementsRunUpToTheCrystalLoad()
+            ' Blue Bay Traders earned rebates of 15.00 and 10.00 on the customers it sponsors; the
+            ' Cash Customer none, so the setup leaves it out. The run stops at the .rpt (none came).
+            ' The statement's customer table wants every column the customer form files.
+            Dim strBlank() As String = {"strCK", "strContact", "strNotes", "strEmailInv", "strEmailStat"}.Concat(Enumerable.Range(1, 12).Select(Function(i) "strField" & i)).ToArray()
+            Dim strZero() As String = {"decBalDue", "decYTDPurch", "decOpenOrders", "bitCreditCtrl", "bitCreditHold", "decIntRate", "decBalDueF", "decYTDPurchF", "decOpenOrdersF", "decTradeDiscPerc"}
+            CreateSales("INSERT INTO rbtmlm (csponsor, nsalesdisc) VALUES ('Blue Bay Traders', 15), ('Blue Bay Traders', 10), ('Cash Customer', 0)",
+                "UPDATE tblCustomers SET dteUpdated = ISNULL(dteUpdated, '2026-01-01'), uID = ISNULL(uID, NEWID()), " &
+                String.Join(", ", strBlank.Select(Function(c) c & " = ISNULL(" & c & ", '')").Concat(strZero.Select(Function(c) c & " = ISNULL(" & c & ", 0)"))))
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+                Try
+                    Dim strListed() As String = Nothing
+                    Using frm = Run(Of frmRptCustMLM, frmRptCustMLMSetup)(Sub(s) strListed = s.lvwNames.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(3).Text).ToArray(), "Load report failed. The report resource NorreLio.PalladiumEnterprise.crCustMLM.rpt is not in App.")
+                        Assert.Equal({"Blue Bay Traders 25.0000"}, strListed)
                     End Using
                 Finally
                     mSystemVariables.MainForm = Nothing
