@@ -1,0 +1,71 @@
+' 001's inventory browser (frmBrowserInv, the Inventory and Summary panels' item): an item picked
+' in the browser's item lookup shows its stock by location and its stock movements, against the
+' sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class BrowserInvTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub APickedItemShowsItsStockByLocationAndItsMovements()
+            Dim strCompany As String = server.CreateSampleCompany()
+            ' The widget's card as the item card saves it, and 5 widgets at MAIN worth 50.00, taken in by a stock adjustment as its posting leaves it.
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                For Each strSql As String In {
+                    "UPDATE tblInv SET strAcctSet = '', strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
+                    "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                    "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decMinimumLevel, decMaxLevel) VALUES ('WIDGET', 'MAIN', 5, 1, 4, 0, 50, 0, 0)",
+                    "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (1, '" & Date.Today.ToString("yyyy-MM-dd") & "', 1, 'IAJ-000000001', 'Stock in', 1, 'Administrator')",
+                    "INSERT INTO tblInvTrackingDT (lngInvTrackID, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, intLineNo) VALUES (1, 'WIDGET', 'MAIN', 5, 50, 5, 0, 50, 0, 1)"}
+                    Call New SqlCommand(strSql, cn).ExecuteNonQuery()
+                Next
+            End Using
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .InvShowItemCost = True}
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteSessionDate = Date.Today
+            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
+            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+
+            Dim strStock As String = Nothing, strMoves As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    ' Opened on the item as the item views' enquiry option opens it (clWPFOptions); the
+                                    ' panel item opens it without one and asks for it in the item picker.
+                                    Using frm As New frmBrowserInv("WIDGET", "", "")
+                                        frm.Show()
+                                        frm.tcBrowser.SelectedTab = frm.tpLocations
+                                        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = frm.fgLocations
+                                        strStock = String.Join("|", Enumerable.Range(fg.Rows.Fixed, fg.Rows.Count - fg.Rows.Fixed).Select(Function(r) String.Join(" ", fg(r, "Location"), fg.GetDataDisplay(r, fg.Cols("On Hand").Index), fg.GetDataDisplay(r, fg.Cols("Available").Index), fg.GetDataDisplay(r, fg.Cols("Value").Index))))
+                                        frm.tcBrowser.SelectedTab = frm.tpTransactions
+                                        fg = frm.fgcTransactions.Grid
+                                        strMoves = String.Join("|", Enumerable.Range(fg.Rows.Fixed, fg.Rows.Count - fg.Rows.Fixed).Where(Function(r) Not fg.Rows(r).IsNode).Select(Function(r) String.Join(" ", fg(r, "Document"), fg(r, "Trans Type"), fg.GetDataDisplay(r, fg.Cols("Quantity In").Index), fg.GetDataDisplay(r, fg.Cols("Value In").Index))))
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("MAIN 5.00 4.00 50.00", strStock)
+            Assert.Equal("IAJ-000000001 Adjustment 5.00 50.00", strMoves)
+        End Sub
+
+    End Class
+
+End Namespace
