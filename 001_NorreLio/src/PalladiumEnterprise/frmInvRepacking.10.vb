@@ -139,7 +139,7 @@ Partial Public Class frmInvRepacking
                         'BIN SELECTION
                         getAllBinItems(CType(flxRepackagedItems(Row, 1), String), CType(flxRepackagedItems(Row, 3), String), CType(flxRepackagedItems(Row, 15), Integer), False)
                         ' Remove bin entries whose row id is not this row.
-                        listInvBinExtRIRowId.RemoveAll(Function(item) item.RIRowId <> Row)
+                        listInvBinExtRIRowId.RemoveAll(Function(item) item.intRowId <> Row)
                         'QUANTITIES IN ASSOCIATED BIN LOCATIONS CHECK: ListInvBinExt
                         CheckQuantityAvailable(Row, GridType.RepackagingItem)
                         'allow for part change on record with Serial or Lot.

@@ -123,7 +123,7 @@ Partial Public Class frmInvRepacking
 
                 ' These are the bin allocations recorded for this repackaged row. They pre-fill
                 ' the bin code (grid column 2) and bin ID (grid column 17).
-                Dim lstNotRec = listInvBinExtRIRowId.Where(Function(y) y.intIssueNumber = Row).ToList()
+                Dim lstNotRec = listInvBinExtRIRowId.Where(Function(y) y.intRowId = Row).ToList()
 
                 Dim frmSer = New frmSerialNumbers(False, lblDocNumber.Text, Row _
                                                       , flxRepackagedItems.Item(Row, 1) _

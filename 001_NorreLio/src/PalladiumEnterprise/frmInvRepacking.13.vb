@@ -128,7 +128,7 @@ Partial Public Class frmInvRepacking
                                         ' The new numbers replace the serial objects in the row's
                                         ' UserData; the transaction is used here only for the
                                         ' lookups.
-                                        oSerialNumbers(serialIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLatestLotNumberDetails.Rows(0)("intFormat")), intNextNumberPartForSerialNumbers, Nothing)
+                                        oSerialNumbers(serialIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLatestLotNumberDetails.Rows(0)("intFormat")), intNextNumberPartForSerialNumbers)
                                     Next serialIndex
                                 End If
                             End If
@@ -183,7 +183,7 @@ Partial Public Class frmInvRepacking
                                                 intNextNumberPartForIdenticalPnSerialNumbers = clInvLotNumber.GetNumberPartFromCreatedLotNumber(oSerialNumbersForIi(serialIndex - 1).SerialNumber, intFormat)
                                                 intNextNumberPartForIdenticalPnSerialNumbers += 1
                                             End If
-                                            oSerialNumbersForIi(serialIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intFormat, intNextNumberPartForIdenticalPnSerialNumbers, Nothing)
+                                            oSerialNumbersForIi(serialIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(intFormat, intNextNumberPartForIdenticalPnSerialNumbers)
                                         Next serialIndex
                                     End If
                                 End If
@@ -207,7 +207,7 @@ Partial Public Class frmInvRepacking
                                                     intNextNumberPartForSerialNumbers = clInvLotNumber.GetNumberPartFromCreatedLotNumber(oIISerialNumbers(serialIndex - 1).SerialNumber, CInt(dtLatestLotNumberDetails.Rows(0)("intFormat")))
                                                     intNextNumberPartForSerialNumbers += 1
                                                 End If
-                                                oIISerialNumbers(serialIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLatestLotNumberDetails.Rows(0)("intFormat")), intNextNumberPartForSerialNumbers, Nothing)
+                                                oIISerialNumbers(serialIndex).SerialNumber = clInvLotNumber.AutoCreateLotNUmber(CInt(dtLatestLotNumberDetails.Rows(0)("intFormat")), intNextNumberPartForSerialNumbers)
                                             Next serialIndex
                                         End If
                                     End If

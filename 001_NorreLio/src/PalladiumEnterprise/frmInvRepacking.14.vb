@@ -39,10 +39,10 @@ Partial Public Class frmInvRepacking
                 'user just change Item
                 If PL_BinAllow = True Then
                     '+ Find Bin with expected corp, expected warehouse and qty
-                    index = listOIInvBinExt.FindIndex(Function(u) u.strCorpID = strCorpId AndAlso u.lngWarehouseId = lngWarehouseId AndAlso u.decQty = decQty)
+                    index = listOIInvBinExt.FindIndex(Function(u) u.strBinCode = strCorpId AndAlso u.lngBinId = lngWarehouseId AndAlso u.decQty = decQty)
                     '+ if can not find bin, then find bin with expected corp and qty 
                     If index < 0 Then
-                        index = listOIInvBinExt.FindIndex(Function(u) u.strCorpID = strCorpId AndAlso u.decQty = decQty)
+                        index = listOIInvBinExt.FindIndex(Function(u) u.strBinCode = strCorpId AndAlso u.decQty = decQty)
                         '+ if can not find bin, then find the first bin with qty
                         If index < 0 AndAlso (listOIInvBinExt.Where(Function(u) u.decQty = decQty).Count = 1) Then
                             index = listOIInvBinExt.FindIndex(Function(u) u.decQty = decQty)
@@ -76,10 +76,10 @@ Partial Public Class frmInvRepacking
                     AdjustPreviousLocationQty(row, GridType.OriginalItem)
                     If PL_BinAllow = True Then
                         '+ Find Bin with expected corp, expected warehouse and qty
-                        index = listOIInvBinExt.FindIndex(Function(u) u.strCorpID = strCorpId AndAlso u.lngWarehouseId = lngWarehouseId AndAlso u.decQty = decQty)
+                        index = listOIInvBinExt.FindIndex(Function(u) u.strBinCode = strCorpId AndAlso u.lngBinId = lngWarehouseId AndAlso u.decQty = decQty)
                         '+ if can not find bin, then find bin with expected corp and qty if qyt fit expect qty => Do not need to open Picker
                         If index < 0 Then
-                            index = listOIInvBinExt.FindIndex(Function(u) u.strCorpID = strCorpId AndAlso u.decQty = decQty)
+                            index = listOIInvBinExt.FindIndex(Function(u) u.strBinCode = strCorpId AndAlso u.decQty = decQty)
                             '+ if can not find bin, then find the first bin with qty
                             If index < 0 AndAlso (listOIInvBinExt.Where(Function(u) u.decQty = decQty).Count = 1) Then
                                 index = listOIInvBinExt.FindIndex(Function(u) u.decQty = decQty)
@@ -104,7 +104,7 @@ Partial Public Class frmInvRepacking
                         flxOriginalIItems.Item(row, GridOrginalItemColumn.LocationIds) = listOIInvBinExt(index).lngBinId
                         ' Clears this row's per-bin entries so the single matched bin becomes its
                         ' only assignment.
-                        listInvBinExtOIRowId.RemoveAll(Function(u) u.row = row)
+                        listInvBinExtOIRowId.RemoveAll(Function(u) u.intRowId = row)
                         UpdateBinQtyAssignList(row, strItemCode, listOIInvBinExt(index).strBinCode, decQty, listOIInvBinExt(index).lngBinId, GridType.OriginalItem)
                         ' QtyValue still holds the previous accepted quantity here, so a bulk row
                         ' whose quantity changed is flagged.
@@ -127,7 +127,7 @@ Partial Public Class frmInvRepacking
                             If PL_BinAllow = True Then
                                 ' The quantity was edited, so the bin is found again by its id
                                 ' instead of by quantity.
-                                index = listOIInvBinExt.FindIndex(Function(u) u.strCorpID = strCorpId AndAlso u.lngWarehouseId = lngWarehouseId AndAlso u.lngBinId = lngBinID)
+                                index = listOIInvBinExt.FindIndex(Function(u) u.strBinCode = strCorpId AndAlso u.lngBinId = lngWarehouseId AndAlso u.lngBinId = lngBinID)
                             Else
                                 index = listOIInvBinExt.FindIndex(Function(u) u.lngBinId = lngBinID)
                             End If
@@ -191,18 +191,18 @@ Partial Public Class frmInvRepacking
             Dim strLocationIds As String = String.Empty
 
             'Open Location and bin picker
-            Dim dlgLocationBin As winInvLocBinPicker = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleIssueQty, strItemCode, strPreviousItemDescp, decQty, listInvBinExtOIRowId.Where(Function(u) u.row = row).ToList, listOIInvBinExt.Where(Function(u) u.row <> row).ToList, False, "", "", False, False, False, False, False, False, 0D)
+            Dim dlgLocationBin As winInvLocBinPicker = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleIssueQty, strItemCode, strPreviousItemDescp, decQty, listInvBinExtOIRowId.Where(Function(u) u.intRowId = row).ToList, listOIInvBinExt.Where(Function(u) u.intRowId <> row).ToList, False, "", "", False, False, False, False, False, False, 0D)
             If dlgLocationBin.ShowDialog Then
                 'user choose New Item
                 If strPreviousItemDescp <> CStr(flxOriginalIItems.Item(row, GridOrginalItemColumn.PrevCorpId)) Then
-                    listInvBinExtOIRowId.RemoveAll(Function(v) v.row = row)
+                    listInvBinExtOIRowId.RemoveAll(Function(v) v.intRowId = row)
                 End If
 
                 'Add into List
                 Dim cntResultLocationBin As winInvLocBinPicker = dlgLocationBin
                 ' Rebuilds this row's entries only from the picker result, so bins the user
                 ' cleared do not stay assigned.
-                listInvBinExtOIRowId.RemoveAll(Function(v) v.row = row)
+                listInvBinExtOIRowId.RemoveAll(Function(v) v.intRowId = row)
                 For k As Integer = 0 To cntResultLocationBin.dtLocationBin.Rows.Count - 1 Step 1
                     ' Picker rows with a zero issue quantity are skipped, so they add no bin code
                     ' or id.

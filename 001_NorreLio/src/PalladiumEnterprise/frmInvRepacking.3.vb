@@ -158,7 +158,7 @@ Partial Public Class frmInvRepacking
                     getAllBinItems(rowBOM.Item(1), rowBOM.Item(3), rowBOM.Item(15), 1)
 
                     'Remove the Bin Location items of the current item
-                    listInvBinExtOIRowId.RemoveAll(Function(x) x.InvRowId = rowBOM.Item(15))
+                    listInvBinExtOIRowId.RemoveAll(Function(x) x.intRowId = rowBOM.Item(15))
                     'Check the quantity available
 
                     CheckQuantityAvailable(.flxOriginalIItems.Rows.Count - 1, GridType.OriginalItem)
@@ -264,7 +264,7 @@ Partial Public Class frmInvRepacking
                         getAllBinItems(.flxRepackagedItems(i, 1), .flxRepackagedItems(i, 3), .flxRepackagedItems(i, 15), 0)
 
                         'Remove the Bin Location items of the current item
-                        listInvBinExtRIRowId.RemoveAll(Function(x) x.InvRowId = .flxRepackagedItems(i, 15))
+                        listInvBinExtRIRowId.RemoveAll(Function(x) x.intRowId = .flxRepackagedItems(i, 15))
 
                         'Check the quantity available
                         CheckQuantityAvailable(i, GridType.RepackagingItem)

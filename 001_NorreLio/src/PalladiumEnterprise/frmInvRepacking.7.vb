@@ -150,7 +150,7 @@ Partial Public Class frmInvRepacking
 
                     getAllBinItems(CType(flxOriginalIItems(Row, 1), String), CType(flxOriginalIItems(Row, 3), String), CType(flxOriginalIItems(Row, 15), Integer), True)
                     ' Bin entries with no bin number are not kept.
-                    listInvBinExtOIRowId.RemoveAll(Function(b) b.BinNumber = "")
+                    listInvBinExtOIRowId.RemoveAll(Function(b) b.strBinCode = "")
 
                     CheckQuantityAvailable(Row, GridType.OriginalItem)
 
