@@ -319,11 +319,11 @@ Partial Public Class frmBrowserInv
 
     ''' <summary>
     ''' What the item earned from each customer in the filter's period: quantity, revenue and cost
-    ''' of its invoice lines (credit notes less), gross profit and margin.
+    ''' of its invoice lines (the lines the Sales tab lists), gross profit and margin.
     ''' </summary>
     Private Sub RefreshProfitInfo()
         Try
-            Dim dt As DataTable = ItemTable("SELECT T1.strCustName, MAX(ISNULL(C.strCustDesc, '')), SUM(CASE WHEN T1.intDocType = 1 THEN -1 ELSE 1 END * T2.decQty), SUM(CASE WHEN T1.intDocType = 1 THEN -1 ELSE 1 END * T2.decLineTotExc), SUM(CASE WHEN T1.intDocType = 1 THEN -1 ELSE 1 END * T2.decCOGS) " &
+            Dim dt As DataTable = ItemTable("SELECT T1.strCustName, MAX(ISNULL(C.strCustDesc, '')), SUM(T2.decQty), SUM(T2.decLineTotExc), SUM(T2.decCOGS) " &
                                             "FROM tblInvoiceDoc T1 INNER JOIN tblInvoiceDocDT T2 ON T1.strInvDocID = T2.strInvDocID LEFT JOIN tblCustomers C ON T1.strCustName = C.strCustName " &
                                             "WHERE T2.strPartNumber = @SQPartNumber AND T1.dteJournalDate BETWEEN @SQDateFrom AND @SQDateTo GROUP BY T1.strCustName ORDER BY T1.strCustName")
             Dim dtGrid As New DataTable
