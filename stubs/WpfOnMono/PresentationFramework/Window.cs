@@ -33,8 +33,6 @@ namespace System.Windows
         // A window never opens here, so it never closes either.
         public event EventHandler Closed;
 
-        public string Title { get; set; }
-
         public void Hide()
         {
         }
