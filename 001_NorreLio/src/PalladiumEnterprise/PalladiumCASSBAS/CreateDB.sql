@@ -1355,6 +1355,33 @@ CREATE TABLE [dbo].[tblCustomerExclCommission] (
 )
 GO
 
+-- Customer rebate statements (001 frmRptCustMLM): the rebate lines of each sponsoring customer
+-- (rbtmlm: the sponsor and the sales discount earned) and the rebate scales (ardisc, the columns of
+-- dsCustMLM's ardisc: status, sales from and to, rebate, personal sales, share and amount of the
+-- business, active and recruited counts, recruiting period, status name).
+CREATE TABLE [dbo].[rbtmlm] (
+    [csponsor] nvarchar(255) NULL,
+    [nsalesdisc] decimal(19,4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ardisc] (
+    [cstatus] nvarchar(50) NULL,
+    [cstatus1] nvarchar(50) NULL,
+    [nSalFrom] decimal(19,4) NULL,
+    [nSalTo] decimal(19,4) NULL,
+    [nRebate] decimal(19,4) NULL,
+    [nPSales] decimal(19,4) NULL,
+    [nPcntBA] decimal(19,4) NULL,
+    [nBA] decimal(19,4) NULL,
+    [nActive] decimal(19,4) NULL,
+    [nRecruit] decimal(19,4) NULL,
+    [dFRecruit] datetime NULL,
+    [dTRecruit] datetime NULL,
+    [cStatName] nvarchar(100) NULL
+)
+GO
+
 CREATE TABLE [dbo].[tblAccountsSec] (
     [intGLNumber] nvarchar(50) NOT NULL,
     [strUserName] nvarchar(100) NOT NULL,
@@ -17421,7 +17448,8 @@ BEGIN
 END
 GO
 
--- Trial balance: account, description, balance (in the account's normal sign) and type.
+-- Trial balance: account, description, balance (in the account's normal sign) and type; the current
+-- earnings account is left out, as its income and expense accounts stand in the list (as frmRptTrialBal).
 CREATE PROCEDURE [dbo].[SPRptTrialBalLoadQuery_1]
     @optCurrentYear_IsChecked bit = 1,
     @optPreviousYear_IsChecked bit = 0,
@@ -17432,13 +17460,13 @@ BEGIN
     SET NOCOUNT ON;
     IF ISNULL(@optHistoryYear_IsChecked, 0) = 1
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccountsHist] WHERE [uidYearID] = @SQuidYearID AND ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
     ELSE IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccountsLY] WHERE ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
     ELSE
         SELECT [intGLNumber], [strDesc], CAST(ISNULL([decBalance], 0) AS decimal(19,4)) AS [decBalance], CAST(ISNULL([intAccType], 0) AS int) AS [intAccType]
-        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 ORDER BY [intGLNumber];
+        FROM [dbo].[tblAccounts] WHERE ISNULL([decBalance], 0) <> 0 AND ISNULL([bitLinkCEarnings], 0) = 0 ORDER BY [intGLNumber];
 END
 GO
 
@@ -20188,7 +20216,9 @@ BEGIN
 END
 GO
 
--- The trial balance preview: what is posted up to the date, with the previewed journal's lines.
+-- The trial balance preview, which starts from the accounts' balances (SPRptTrialBalLoadQuery_1):
+-- what takes them back to the date (type 1: what is posted after it, and the previewed journal
+-- @SQlngJourId, turned round) and the previewed journal's lines (type 2).
 CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
     @SQAsAtDate datetime,
     @strGLNumber nvarchar(max) = NULL,
@@ -20199,8 +20229,24 @@ CREATE PROCEDURE [dbo].[SPRptFPTrialBalLoadQuery_2]
 AS
 BEGIN
     SET NOCOUNT ON;
-    EXEC [dbo].[SPRptFPBalSheetLoadQuery_1_3] @SQAsAtDate = @SQAsAtDate, @strGLNumber = @strGLNumber, @strREName = @strREName, @SQlngJourId = @SQlngJourId,
-        @optCurrentYear_IsChecked = @optCurrentYear_IsChecked, @optPreviousYear_IsChecked = @optPreviousYear_IsChecked;
+    CREATE TABLE #p ([intGLNumber] nvarchar(50), [decDebits] decimal(19,4), [decCredits] decimal(19,4), [decAmount] decimal(19,4), [intType] int);
+    IF ISNULL(@optPreviousYear_IsChecked, 0) = 1
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, -SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEntLY] e INNER JOIN [dbo].[tblJournalLY] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] > @SQAsAtDate OR j.[lngJourID] = ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntLY] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    ELSE
+    BEGIN
+        INSERT INTO #p SELECT e.[intGLNumber], 0, 0, -SUM(ISNULL(e.[decAmount], 0)), 1 FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+        WHERE j.[dteJournalDate] > @SQAsAtDate OR j.[lngJourID] = ISNULL(@SQlngJourId, 0) GROUP BY e.[intGLNumber];
+        INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEnt] WHERE [lngJourID] = ISNULL(@SQlngJourId, 0);
+    END
+    INSERT INTO #p SELECT [intGLNumber], ISNULL([decDebits], 0), ISNULL([decCredits], 0), 0, 2 FROM [dbo].[tblJournalEntryDocREDT] WHERE [strREName] = @strREName;
+    SELECT [intGLNumber], CAST([decDebits] AS decimal(19,4)) AS [decDebits], CAST([decCredits] AS decimal(19,4)) AS [decCredits], CAST([decAmount] AS decimal(19,4)) AS [decAmount], [intType]
+    FROM #p
+    WHERE ISNULL(@strGLNumber, '') = '' OR [intGLNumber] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](REPLACE(@strGLNumber, '''', ''), ','))
+    ORDER BY [intType], [intGLNumber];
 END
 GO
 
@@ -21572,6 +21618,44 @@ BEGIN
         CAST(ISNULL((SELECT SUM([decAmount]) FROM #c WHERE [dteJournalDate] >= @finYearStartDate AND [dteJournalDate] <= @periodEndDate), 0) AS decimal(19,4)) AS [yearToDateCommitment],
         ISNULL((SELECT TOP 1 [strDesc] FROM [dbo].[tblAccounts] WHERE [intGLNumber] = @item), '') AS [description],
         CAST(NULL AS nvarchar(255)) AS [approvedBy];
+END
+GO
+
+-- The budget analysis (001 frmRptBudgetAnalysis), read by position: per account with a budget
+-- (tblAcctBudgets), its number and description, the budget of the periods the dates cover
+-- (counted from the financial year's start, as above), what is posted to it in them (spent), what
+-- open purchase orders commit to it (their lines name the account as the budget check above reads
+-- them), what is left (budget less spent and committed) and what open requisitions ask for.
+CREATE PROCEDURE [dbo].[prBudgetAnalysis_Select]
+    @periodStartDate datetime,
+    @periodEndDate datetime
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @yearStart datetime = ISNULL((SELECT TOP 1 [dteYearStarts] FROM [dbo].[tblCompany]), @periodStartDate);
+    DECLARE @p1 int = DATEDIFF(month, @yearStart, @periodStartDate) + 1, @p2 int = DATEDIFF(month, @yearStart, @periodEndDate) + 1;
+    CREATE TABLE #b ([intGLNumber] nvarchar(50), [decBudget] decimal(19,4));
+    INSERT INTO #b SELECT [intGLNumber],
+        CASE WHEN 1 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod1], 0) ELSE 0 END + CASE WHEN 2 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod2], 0) ELSE 0 END
+        + CASE WHEN 3 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod3], 0) ELSE 0 END + CASE WHEN 4 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod4], 0) ELSE 0 END
+        + CASE WHEN 5 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod5], 0) ELSE 0 END + CASE WHEN 6 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod6], 0) ELSE 0 END
+        + CASE WHEN 7 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod7], 0) ELSE 0 END + CASE WHEN 8 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod8], 0) ELSE 0 END
+        + CASE WHEN 9 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod9], 0) ELSE 0 END + CASE WHEN 10 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod10], 0) ELSE 0 END
+        + CASE WHEN 11 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod11], 0) ELSE 0 END + CASE WHEN 12 BETWEEN @p1 AND @p2 THEN ISNULL([decPeriod12], 0) ELSE 0 END
+    FROM [dbo].[tblAcctBudgets];
+    CREATE TABLE #r ([intGLNumber] nvarchar(50), [decBudget] decimal(19,4), [decSpent] decimal(19,4), [decCommitted] decimal(19,4), [decRequired] decimal(19,4));
+    INSERT INTO #r SELECT b.[intGLNumber], b.[decBudget],
+        ISNULL((SELECT SUM(e.[decAmount]) FROM [dbo].[tblJournalEnt] e INNER JOIN [dbo].[tblJournal] j ON j.[lngJourID] = e.[lngJourID]
+                WHERE e.[intGLNumber] = b.[intGLNumber] AND j.[dteJournalDate] >= @periodStartDate AND j.[dteJournalDate] <= @periodEndDate), 0),
+        ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+                WHERE d.[strPartNumber] = b.[intGLNumber] AND ISNULL(h.[bitCleared], 0) = 0 AND h.[intDocType] = 1 AND h.[dteJournalDate] >= @periodStartDate AND h.[dteJournalDate] <= @periodEndDate), 0),
+        ISNULL((SELECT SUM(d.[decLineTotExc]) FROM [dbo].[tblOrderDocPDT] d INNER JOIN [dbo].[tblOrderDocP] h ON h.[strOrdPDocID] = d.[strOrdPDocID]
+                WHERE d.[strPartNumber] = b.[intGLNumber] AND ISNULL(h.[bitCleared], 0) = 0 AND h.[intDocType] = 2 AND h.[dteJournalDate] >= @periodStartDate AND h.[dteJournalDate] <= @periodEndDate), 0)
+    FROM #b b;
+    SELECT r.[intGLNumber], ISNULL(a.[strDesc], '') AS [strDesc], CAST(r.[decBudget] AS decimal(19,4)) AS [decBudget], CAST(r.[decSpent] AS decimal(19,4)) AS [decSpent],
+        CAST(r.[decCommitted] AS decimal(19,4)) AS [decCommitted], CAST(r.[decBudget] - r.[decSpent] - r.[decCommitted] AS decimal(19,4)) AS [decAvailable], CAST(r.[decRequired] AS decimal(19,4)) AS [decRequired]
+    FROM #r r LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = r.[intGLNumber]
+    ORDER BY r.[intGLNumber];
 END
 GO
 
@@ -23328,6 +23412,84 @@ BEGIN
         ) x
         WHERE ISNULL(@SQOmit, 0) = 0 OR (@SQOmit = 1 AND x.[decBalance] <> 0) OR (@SQOmit = 2 AND x.[decBalance] >= ISNULL(@SQBalance, 0))
         ORDER BY CASE WHEN @SQSortType = '1' THEN x.[strCustDesc] ELSE x.[strCustName] END, x.[strCustName];
+END
+GO
+
+-- ===================== Customer statements, open items (001 frmRptCustStatements, "outstanding up to date") =====================
+-- The statement lines of @SQCustID (with the customers under it when it prints as a consolidated
+-- national account, intNAPrintMethod = @SQConsolidated) as at @SQAsAt: every posting (tblCustTransDT,
+-- not reversed, not of type @SQintTransType) of each document still owing on @SQAsAt or settled by a
+-- posting after @SQPaidIn; receipts to sales orders count as in the brought-forward statement, and with
+-- @SQOpenSalesOrder the open sales orders themselves. Read by position: reference, document, date,
+-- due date, the document's type, the posting's type, the document's ID, amount, the document's date,
+-- sales person, the amount aged into five columns (not yet due; overdue less than @SQPeriod1 days,
+-- less than @SQPeriod2, less than @SQPeriod3, and more; with @SQUseCalAge by calendar month of the
+-- document's date instead: this month, one, two, three, four or more back; with @SQShowDoc the
+-- document's date is aged against @SQAsAtCriteria), what the document still owes, account and its
+-- description.
+CREATE PROCEDURE [dbo].[GetCustomerStatements]
+    @SQCustID nvarchar(255),
+    @SQAsAt datetime,
+    @SQPaidIn datetime,
+    @SQConsolidated int = 1,
+    @SQintTransType int = 5,
+    @SQOpenSalesOrder bit = 0,
+    @SQUseCalAge bit = 0,
+    @SQShowDoc bit = 0,
+    @SQAsAtCriteria datetime = NULL,
+    @SQPeriod1 int = 30,
+    @SQPeriod2 int = 60,
+    @SQPeriod3 int = 90
+AS
+BEGIN
+    SET NOCOUNT ON;
+    DECLARE @To datetime = DATEADD(day, 1, CAST(@SQAsAt AS date));
+    WITH k AS (
+        SELECT c.[strCustName], ISNULL(c.[strCustDesc], '') AS [strCustDesc] FROM [dbo].[tblCustomers] c
+        WHERE c.[strCustName] = @SQCustID
+           OR c.[strParentCust] IN (SELECT p.[strCustName] FROM [dbo].[tblCustomers] p WHERE p.[strCustName] = @SQCustID AND p.[intNAPrintMethod] = @SQConsolidated)
+    ), l AS (
+        SELECT t.[lngCustTrID], d.[lngID], t.[strCustName], t.[intTransType] AS [intDocType], ISNULL(d.[intTransType], t.[intTransType]) AS [intTransType],
+            d.[dteJournalDate], t.[dteJournalDate] AS [dteDocDate], ISNULL(t.[dteDueDate], t.[dteJournalDate]) AS [dteDueDate],
+            CASE WHEN d.[lngCustPayID] IS NULL THEN ISNULL(t.[strInvDepNumber], '') ELSE ISNULL(r.[strComment], '') END AS [strReference],
+            CASE WHEN d.[lngCustPayID] IS NULL THEN ISNULL(t.[strInvDocID], ISNULL(t.[strOrdDocID], '')) ELSE ISNULL(r.[strSource], '') END AS [strDocument],
+            CAST(CASE WHEN ISNULL(d.[bitIsForeign], 0) = 1 THEN ISNULL(d.[decAmountF], 0) ELSE ISNULL(d.[decAmount], 0) END AS decimal(19,4)) AS [decAmount],
+            ISNULL((SELECT TOP 1 i.[strSalesName] FROM [dbo].[tblInvoiceDoc] i WHERE i.[strInvDocID] = t.[strInvDocID]), '') AS [strSalesName]
+        FROM [dbo].[tblCustTrans] t
+        INNER JOIN [dbo].[tblCustTransDT] d ON d.[lngCustTrID] = t.[lngCustTrID]
+        LEFT JOIN [dbo].[tblCustPay] r ON r.[lngCustPayID] = d.[lngCustPayID]
+        WHERE t.[strCustName] IN (SELECT [strCustName] FROM k) AND ISNULL(d.[bitReversed], 0) = 0 AND d.[dteJournalDate] < @To
+          AND ISNULL(d.[intTransType], t.[intTransType]) <> ISNULL(@SQintTransType, -1)
+          AND (t.[strOrdDocID] IS NULL OR t.[strInvDocID] IS NOT NULL OR d.[lngCustPayID] IS NOT NULL)
+    ), o AS (
+        SELECT [lngCustTrID], SUM([decAmount]) AS [decOwing], MAX([dteJournalDate]) AS [dteLast] FROM l GROUP BY [lngCustTrID]
+    ), x AS (
+        SELECT l.[strReference], l.[strDocument], l.[dteJournalDate], l.[dteDueDate], l.[intDocType], l.[intTransType], l.[lngCustTrID], l.[decAmount], l.[dteDocDate], l.[strSalesName],
+            o.[decOwing], l.[strCustName], l.[lngID]
+        FROM l INNER JOIN o ON o.[lngCustTrID] = l.[lngCustTrID]
+        WHERE o.[decOwing] <> 0 OR o.[dteLast] > @SQPaidIn
+        UNION ALL
+        SELECT ISNULL(s.[strReference], ''), s.[strOrdDocID], s.[dteJournalDate], ISNULL(s.[dteRequired], s.[dteJournalDate]), 1, 1, CAST(0 AS bigint),
+            CAST(CASE WHEN ISNULL(s.[bitIsForeign], 0) = 1 THEN ISNULL(s.[decTotalF], 0) ELSE ISNULL(s.[decTotal], 0) END AS decimal(19,4)), s.[dteJournalDate], ISNULL(s.[strSalesName], ''),
+            CAST(CASE WHEN ISNULL(s.[bitIsForeign], 0) = 1 THEN ISNULL(s.[decTotalF], 0) ELSE ISNULL(s.[decTotal], 0) END AS decimal(19,4)), s.[strCustName], CAST(0 AS bigint)
+        FROM [dbo].[tblOrderDoc] s
+        WHERE ISNULL(@SQOpenSalesOrder, 0) = 1 AND s.[intDocType] = 1 AND ISNULL(s.[bitCleared], 0) = 0 AND s.[dteJournalDate] < @To AND s.[strCustName] IN (SELECT [strCustName] FROM k)
+    ), a AS (
+        SELECT x.*,
+            CASE WHEN ISNULL(@SQUseCalAge, 0) = 1 THEN -1 ELSE DATEDIFF(day, CASE WHEN ISNULL(@SQShowDoc, 0) = 1 THEN x.[dteDocDate] ELSE x.[dteDueDate] END,
+                CASE WHEN ISNULL(@SQShowDoc, 0) = 1 THEN ISNULL(@SQAsAtCriteria, @SQAsAt) ELSE @SQAsAt END) END AS [intDays],
+            CASE WHEN ISNULL(@SQUseCalAge, 0) = 1 THEN DATEDIFF(month, x.[dteDocDate], @SQAsAt) ELSE -1 END AS [intMonths]
+        FROM x
+    )
+    SELECT a.[strReference], a.[strDocument], a.[dteJournalDate], a.[dteDueDate], a.[intDocType], a.[intTransType], a.[lngCustTrID], a.[decAmount], a.[dteDocDate], a.[strSalesName],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] <= 0) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] < 0) THEN a.[decAmount] ELSE 0 END AS [decCurrent],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] = 1) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= 0 AND a.[intDays] < @SQPeriod1) THEN a.[decAmount] ELSE 0 END AS [decPeriod2],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] = 2) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= @SQPeriod1 AND a.[intDays] < @SQPeriod2) THEN a.[decAmount] ELSE 0 END AS [decPeriod3],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] = 3) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= @SQPeriod2 AND a.[intDays] < @SQPeriod3) THEN a.[decAmount] ELSE 0 END AS [decPeriod4],
+        CASE WHEN (@SQUseCalAge = 1 AND a.[intMonths] >= 4) OR (ISNULL(@SQUseCalAge, 0) = 0 AND a.[intDays] >= @SQPeriod3) THEN a.[decAmount] ELSE 0 END AS [decPeriod5],
+        a.[decOwing], a.[strCustName], k.[strCustDesc]
+    FROM a INNER JOIN k ON k.[strCustName] = a.[strCustName]
+    ORDER BY a.[strCustName], a.[dteJournalDate], a.[intTransType], a.[strDocument], a.[lngID];
 END
 GO
 
