@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 Imports NorreLio.Palladium.Common.Settings
 Imports Palladium.Common.Helpers
+Imports Palladium.DAL
 
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmManufactureJobs
@@ -11,19 +12,20 @@ Partial Public Class frmManufactureJobs
     ''' written again); the header in tblManJob (status open), the bills in tblManJobByProd, the
     ''' operations in tblManJobOp and the components in tblManJobCompInv/Lab/Mach/Overhead; the
     ''' manufactured stock of its items is synced. Stock and ledger move later, when work in
-    ''' progress is issued and the job is closed. The job is then loaded again (locked).
+    ''' progress is issued and the job is closed. A reversal (blnReversal) is recorded as a job of its
+    ''' own under the next JB number, status reversed, its lines holding the quantities and values
+    ''' reversed, which LoadJob takes off the job it reverses; RecordReversal moves its stock. The
+    ''' job is then loaded again (locked).
     ''' </summary>
     Private Sub ProcessJob()
         Dim trTrans As SqlTransaction = Nothing
         Try
-            ' A partial reversal's own job (tblManJobReversed.strJBDocIDRev) is written nowhere in
-            ' the code, so it is refused rather than recorded as an ordinary job.
-            If blnReversal Then Throw New InvalidUserOperationException("Reversing a job is not available.")
-
+            ' A reversal's work in progress account, read before the transaction holds the connection.
+            Dim linkedAccounts As clLinkedAccounts = If(blnReversal, New clLinkedAccounts(dtpDocDate.Value), Nothing)
             If cn.State <> ConnectionState.Open Then cn.Open()
             trTrans = cn.BeginTransaction
 
-            If blnAdjust Then
+            If blnAdjust And Not blnReversal Then
                 For Each strTable As String In New String() {"tblManJobByProd", "tblManJobOp", "tblManJobCompInv", "tblManJobCompLab", "tblManJobCompMach", "tblManJobCompOverhead"}
                     Dim cmdDel As New SqlCommand("DELETE FROM " & strTable & " WHERE strJBDocID = @SQJBDocID", cn, trTrans)
                     cmdDel.Parameters.AddWithValue("@SQJBDocID", txtDocNumber.Text)
@@ -41,7 +43,7 @@ Partial Public Class frmManufactureJobs
                 cmdLast.ExecuteNonQuery()
                 Dim cmdIns As New SqlCommand("INSERT INTO tblManJob (strJBDocID, dteJournalDate, dteRequired, strReference, strCustName, intType, strWCCode, dteSystemDate, strUserName, dteRowUpdated) VALUES (@SQJBDocID, @SQJournalDate, @SQRequired, @SQReference, @SQCustName, @SQType, @SQWCCode, @SQSystemDate, @SQUserName, @SQSystemDate)", cn, trTrans)
                 AddHeaderParameters(cmdIns)
-                cmdIns.Parameters.AddWithValue("@SQType", CInt(PL_JobStatus.Open))
+                cmdIns.Parameters.AddWithValue("@SQType", CInt(If(blnReversal, PL_JobStatus.Reversed, PL_JobStatus.Open)))
                 cmdIns.ExecuteNonQuery()
             End If
 
@@ -99,6 +101,8 @@ Partial Public Class frmManufactureJobs
                 cmd.ExecuteNonQuery()
             Next
 
+            If blnReversal Then RecordReversal(trTrans, linkedAccounts)
+
             Dim ManufactureInventory As New clInvManufactured
             ManufactureInventory.SyncManufactured(trTrans, False, Settings.mEnums.PL_AllocationSource.ManufactureJob, txtDocNumber.Text, Nothing)
 
@@ -118,8 +122,81 @@ Partial Public Class frmManufactureJobs
         End Try
 
         blnAdjust = False
+        blnReversal = False
         mSystemVariables.MainForm.RefreshAllForms()
         LoadJob(txtDocNumber.Text)
+    End Sub
+
+    ''' <summary>
+    ''' A reversal's stock and ledger, as frmManufacturePostWIP posts work in progress: the reversed
+    ''' by-products (column 8, at their manufactured unit cost in column 15) leave stock from the bins
+    ''' they were closed into, the reversed components (column 8, at their value in column 10) come
+    ''' back to the bins they were issued from, and one journal balances them against work in
+    ''' progress. tblManJobReversed links the reversing job to the job it reverses
+    ''' (lblDocInfoNumber), as LoadJob reads it.
+    ''' </summary>
+    Private Sub RecordReversal(ByVal trTrans As SqlTransaction, ByVal linkedAccounts As clLinkedAccounts)
+        Dim objInvEntry As New clInvEntry(trTrans, clInvEntry.InvEntryType.Adjustments, dtpDocDate.Value, clInvEntry.eTIMSStockType.Adjustment)
+        Dim intLine As Integer = 0
+        For i As Integer = 1 To flxByProducts.Rows.Count - 1
+            Dim intRowId As Integer = CInt(flxByProducts(i, 21))
+            AddReversalLine(objInvEntry, intLine, CStr(flxByProducts(i, 1)), CStr(flxByProducts(i, 4)), -CDec(flxByProducts(i, 8)), -Math.Round(CDec(flxByProducts(i, 8)) * CDec(flxByProducts(i, 15)), 2), listInvBinExtRowIdProduct.Where(Function(x) x.intRowId = intRowId))
+        Next
+        For i As Integer = 1 To flxInventory.Rows.Count - 1
+            Dim intRowId As Integer = CInt(flxInventory(i, 21))
+            AddReversalLine(objInvEntry, intLine, CStr(flxInventory(i, 2)), CStr(flxInventory(i, 4)), CDec(flxInventory(i, 8)), CDec(flxInventory(i, 10)), listInvBinExtRowId.Where(Function(x) x.intRowId = intRowId))
+        Next
+        objInvEntry.uCommitJournal(False, False)
+
+        Dim GLEntry As New clGLEntry(trTrans, dtpDocDate.Value, mSystemVariables.PL_HomeCurrencyCode, 1, False)
+        GLEntry.CallingModule = clGLEntry.JournalModule.aecjm_InventoryAndServices
+        GLEntry.BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Misc
+        GLEntry.BankReconType = clGLEntry.BankReconTransModuleTypes.Inventory
+        GLEntry.CustVendGenInvID = objInvEntry.InvTrackingID
+        GLEntry.EntryType = clGLEntry.JournalEntryType.aecjet_InventoryAdjustments
+        GLEntry.PayType = clGLEntry.JournalEntryPayType.Unclassifed
+        GLEntry.Comment = "Reversing Manufacturing Closed Job"
+        GLEntry.Source = txtDocNumber.Text
+        ' What the lines credit net of what they debit is debited to work in progress.
+        Dim decWIP As Decimal = 0
+        For i As Integer = 0 To objInvEntry.EntriesCount - 1
+            With objInvEntry(i)
+                GLEntry.AddEntry(.RevenueAccount, .AmountRevenue, .AmountRevenueIsCredit, txtDocNumber.Text, 0, 0, "", False, "", 0, False, False, "", False)
+                GLEntry.AddEntry(.ExpenseAccount, .AmountExp, .AmountExpIsCredit, txtDocNumber.Text, 0, 0, "", False, "", 0, False, False, "", False)
+                GLEntry.AddEntry(.VarianceAccount, .AmountVariance, .AmountVarianceIsCredit, txtDocNumber.Text, 0, 0, "", False, "", 0, False, False, "", False)
+                decWIP += If(.AmountRevenueIsCredit, .AmountRevenue, -.AmountRevenue) + If(.AmountExpIsCredit, .AmountExp, -.AmountExp) + If(.AmountVarianceIsCredit, .AmountVariance, -.AmountVariance)
+                If mSystemVariables.PL_NonIntegratedStock = False Then
+                    GLEntry.AddEntry(.AssetAccount, .AmountAsset, .AmountAssetIsCredit, txtDocNumber.Text, 0, 0, "", False, "", 0, False, False, "", False)
+                    decWIP += If(.AmountAssetIsCredit, .AmountAsset, -.AmountAsset)
+                End If
+            End With
+        Next
+        If decWIP <> 0 Then GLEntry.AddEntry(linkedAccounts.WorkInProgress, Math.Abs(decWIP), decWIP < 0, txtDocNumber.Text, 0, 0, "", False, "", 0, False, False, "", False)
+        GLEntry.uCommit(False, False, False, 0)
+        lngJournalID = GLEntry.RETURNTransJournalNumber
+        objInvEntry.uCommitInvTrans(lngJournalID, PL_InvTrackingModuleTypes.Manufacturing, txtDocNumber.Text, lblDocInfoNumber.Text)
+
+        Dim cmd As New SqlCommand("INSERT INTO tblManJobReversed (strJBDocID, strJBDocIDRev, dteSystemDate, dteJournalDate, strUserName, lngJourID) VALUES (@SQJBDocID, @SQJBDocIDRev, @SQSystemDate, @SQJournalDate, @SQUserName, @SQJourID)", cn, trTrans)
+        cmd.Parameters.AddWithValue("@SQJBDocID", lblDocInfoNumber.Text)
+        cmd.Parameters.AddWithValue("@SQJBDocIDRev", txtDocNumber.Text)
+        cmd.Parameters.AddWithValue("@SQSystemDate", Date.Now)
+        cmd.Parameters.AddWithValue("@SQJournalDate", dtpDocDate.Value.Date)
+        cmd.Parameters.AddWithValue("@SQUserName", PL_oCurrentUser.UserName)
+        cmd.Parameters.AddWithValue("@SQJourID", lngJournalID)
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>One reversed line into stock (or out of it), spread over its bins as far as their quantities go.</summary>
+    Private Sub AddReversalLine(ByVal objInvEntry As clInvEntry, ByRef intLine As Integer, ByVal strPartNumber As String, ByVal strLocation As String, ByVal decQty As Decimal, ByVal decValue As Decimal, ByVal bins As IEnumerable(Of InvBinExt))
+        If decQty = 0 Then Return
+        intLine += 1
+        objInvEntry.Add(strPartNumber, strLocation, decQty, intLine, True, decValue)
+        Dim decLeft As Decimal = Math.Abs(decQty)
+        For Each entry As InvBinExt In bins
+            Dim decBin As Decimal = Math.Min(decLeft, entry.decIssueQty)
+            If decBin > 0 Then objInvEntry.AddBinEntries(entry.strPartNumber, entry.strLocName, Math.Sign(decQty) * decBin, intLine, entry.lngBinId)
+            decLeft -= decBin
+        Next
     End Sub
 
     Private Sub AddHeaderParameters(ByVal cmd As SqlCommand)

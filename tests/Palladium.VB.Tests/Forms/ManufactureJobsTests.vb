@@ -1,8 +1,9 @@
 ' 001's manufacturing jobs (frmManufactureJobs): the Manufacturing panel's Process Jobs item, double-
 ' clicked as the panel's own handler reads its code, opens a new job; a bill of materials is added
 ' (frmInvItemBOM), its operations and components generated for the quantity to make, and the job is
-' recorded under the next JB number, then adjusted in place, against the sample company (CreateDB + InstallCompany) on the
-' SQL Server stand-in.
+' recorded under the next JB number, then adjusted in place; a closed job is reversed (its item out of
+' stock, its components back from work in progress), against the sample company (CreateDB +
+' InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -93,6 +94,80 @@ Namespace Forms
                 End Using
                 Using cmd As New SqlCommand("SELECT strWCCode + ': ' + strNotes FROM tblManJobOp WHERE strJBDocID = 'JB-000000008'", cn)
                     Assert.Equal("WC1: Glue and screw", CStr(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub AClosedJobReversedTakesItsItemOutOfStockAndPutsItsComponentsBack()
+            ' JB1 closed one table (100) made of four legs issued to its work in progress, all in bin M1.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "UPDATE tblLastIDs SET lngJBNumber = 7",
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkWIP, bitIsLinkedAccount) VALUES ('1350', 'Work in progress', 1, 1, 5, 'ZAR', 1, 1)",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('TABLE', 'Table', 1, 'STOCK', 'Each', 1, 0, 1, 1, 100), ('LEG', 'Table leg', 1, 'STOCK', 'Each', 1, 0, 0, 0, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 'STOCK', 1, 0, 1, 0, 100, 0, 1), ('LEG', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 1)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('TABLE', 'MAIN', 1, 1, 0, 1, 1, 1), ('LEG', 'MAIN', 1, 0, 0, 0, 1, 1)",
+                "INSERT INTO tblManWorkCentre (strWCCode, strDesc, bitInactive) VALUES ('WC1', 'Assembly', 0)",
+                "INSERT INTO tblManJob (strJBDocID, intType, strReference, dteJournalDate, dteRequired, strWCCode) VALUES ('JB1', 1, 'Order 7', '2026-06-10', '2026-06-20', 'WC1')",
+                "INSERT INTO tblManJobByProd (strJBDocID, strPartNumber, strDesc, strLocation, decManQty, decQty) VALUES ('JB1', 'TABLE', 'Table', 'MAIN', 1, 1)",
+                "INSERT INTO tblManJobOp (strWCCode, strNotes, strJBDocID) VALUES ('WC1', '', 'JB1')",
+                "INSERT INTO tblManJobCompInv (intLineNo, strPartNumber, strDesc, strLocation, decManQty, decManAmount, strBOMNumber, strJBDocID, strWCCode, decQty, decPPUnit) VALUES (1, 'LEG', 'Table leg', 'MAIN', 4, 100, 'TABLE', 'JB1', 'WC1', 4, 25)",
+                "INSERT INTO tblManWIP (strWIPDocID, strJBDocID, strWCCode, dteJournalDate, intType) VALUES ('WP1', 'JB1', 'WC1', '2026-06-12', 1)",
+                "INSERT INTO tblManWIPCompInv (strWIPDocID, intLineNo, strPartNumber, strLocation, decPostQty, decPostAmount, strBOMNumber) VALUES ('WP1', 1, 'LEG', 'MAIN', 4, 100, 'TABLE')",
+                "INSERT INTO tblManWIPCompInvBin (strWIPDocId, intLineNo, lngBinId, decQty) VALUES ('WP1', 1, 1, 4)",
+                "INSERT INTO tblManJobClose (strJBDocID, strPartNumber, decManQtyClosed, decManAmount, decManUnitCost, intType, lngJourID, dteJournalDate, dteSystemDate) VALUES ('JB1', 'TABLE', 1, 100, 100, 1, 1, '2026-06-14', '2026-06-14')",
+                "INSERT INTO tblManJobCloseBin (strInvDocID, intLineNo, lngBinID, decQty) VALUES ('JB1', 1, 1, 1)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
+            Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
+
+            Dim strShown As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Manufacture
+                                        panel.Show()
+                                        panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Process Jobs").Selected = True
+                                        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel.lvwMenu, {EventArgs.Empty})
+                                    End Using
+                                    Using frm As frmManufactureJobs = Application.OpenForms.OfType(Of frmManufactureJobs)().Single()
+                                        frm.LoadJob("JB1") ' as the production schedule opens a job
+                                        frm.btnReverse.PerformClick()
+                                        frm.btnRecord.PerformClick()
+                                        strShown = String.Join("|", frm.txtDocNumber.Text, frm.lblStatus.Text, frm.lblDocInfoNumber.Text)
+                                        ' Nothing of JB1 is left to reverse: neither its table nor its legs in work in progress.
+                                        frm.LoadJob("JB1")
+                                        strShown &= String.Format("|{0:0.##}|{1:0.##}", frm.flxByProducts(1, 11), frm.flxInventory(1, 14))
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("JB-000000008|REVERSED|JB1|0|0", strShown)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT E.strPartNumber, E.decOnHand, E.decValue, B.decOnHand FROM tblInvExt E INNER JOIN tblInvExtBin B ON E.strPartNumber = B.strPartNumber ORDER BY E.strPartNumber", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("LEG|4|100|4", String.Format("{0}|{1:0.##}|{2:0.##}|{3:0.##}", dr(0), dr(1), dr(2), dr(3)))
+                    Assert.True(dr.Read())
+                    Assert.Equal("TABLE|0|0|0", String.Format("{0}|{1:0.##}|{2:0.##}|{3:0.##}", dr(0), dr(1), dr(2), dr(3)))
+                End Using
+                ' The reversing job holds what it reversed; its journal balances, the stock account and work in progress net to nothing.
+                Using cmd As New SqlCommand("SELECT J.intType, R.strJBDocID, P.decManQty, C.decManQty, (SELECT SUM(decDebits) - SUM(decCredits) FROM tblJournalEnt WHERE lngJourID = R.lngJourID), (SELECT COUNT(*) FROM tblJournalEnt WHERE lngJourID = R.lngJourID AND intGLNumber = '1350' AND decDebits <> decCredits) FROM tblManJob J INNER JOIN tblManJobReversed R ON J.strJBDocID = R.strJBDocIDRev INNER JOIN tblManJobByProd P ON J.strJBDocID = P.strJBDocID INNER JOIN tblManJobCompInv C ON J.strJBDocID = C.strJBDocID WHERE J.strJBDocID = 'JB-000000008'", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                    Assert.True(dr.Read())
+                    Assert.Equal("5|JB1|1|4|0|0", String.Format("{0}|{1}|{2:0.##}|{3:0.##}|{4:0.##}|{5}", dr(0), dr(1), dr(2), dr(3), dr(4), dr(5)))
                 End Using
             End Using
         End Sub

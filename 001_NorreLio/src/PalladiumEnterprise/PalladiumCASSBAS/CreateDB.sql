@@ -14026,11 +14026,11 @@ CREATE PROCEDURE [dbo].[prManCloseJobBin_Save]
     @SQdecQty decimal(19,4) = NULL
 AS
 BEGIN
-    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblManCloseJobBin] WHERE [lngId] = @SQlngId)
-        UPDATE [dbo].[tblManCloseJobBin] SET [strInvDocId] = @SQstrOrdPGDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
+    IF ISNULL(@SQlngId, 0) <> 0 AND EXISTS (SELECT 1 FROM [dbo].[tblManJobCloseBin] WHERE [lngId] = @SQlngId)
+        UPDATE [dbo].[tblManJobCloseBin] SET [strInvDocId] = @SQstrOrdPGDocID, [intLineNo] = @SQintLineNo, [lngBinId] = @SQlngBinId, [decQty] = ISNULL(@SQdecQty, 0)
         WHERE [lngId] = @SQlngId;
     ELSE
-        INSERT INTO [dbo].[tblManCloseJobBin] ([strInvDocId], [intLineNo], [lngBinId], [decQty])
+        INSERT INTO [dbo].[tblManJobCloseBin] ([strInvDocId], [intLineNo], [lngBinId], [decQty])
         VALUES (@SQstrOrdPGDocID, @SQintLineNo, @SQlngBinId, ISNULL(@SQdecQty, 0));
 END
 GO
@@ -14041,7 +14041,7 @@ AS
 BEGIN
     SET NOCOUNT ON;
     SELECT d.[lngId], d.[strInvDocId], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
-    FROM [dbo].[tblManCloseJobBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
+    FROM [dbo].[tblManJobCloseBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
     WHERE d.[strInvDocId] = @SQstrInvDocId
     ORDER BY d.[intLineNo], b.[strBinCode];
 END
@@ -14071,7 +14071,7 @@ BEGIN
     SET NOCOUNT ON;
     SELECT d.[lngId], d.[strWIPDocId], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
     FROM [dbo].[tblManWIPCompInvBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
-    WHERE d.[strWIPDocId] = @SQstrInvDocId
+    WHERE d.[strWIPDocId] IN (SELECT [strWIPDocID] FROM [dbo].[tblManWIP] WHERE [strJBDocID] = @SQstrInvDocId)
     ORDER BY d.[intLineNo], b.[strBinCode];
 END
 GO
@@ -14833,7 +14833,7 @@ BEGIN
           + (SELECT COUNT(*) FROM [dbo].[tblInvRepackDocDTBin] WHERE [lngBinId] = @SQlngBinId)
           + (SELECT COUNT(*) FROM [dbo].[tblInvoiceDocDTBin] WHERE [lngBinId] = @SQlngBinId)
           + (SELECT COUNT(*) FROM [dbo].[tblInvoiceDocPDTBin] WHERE [lngBinId] = @SQlngBinId)
-          + (SELECT COUNT(*) FROM [dbo].[tblManCloseJobBin] WHERE [lngBinId] = @SQlngBinId)
+          + (SELECT COUNT(*) FROM [dbo].[tblManJobCloseBin] WHERE [lngBinId] = @SQlngBinId)
           + (SELECT COUNT(*) FROM [dbo].[tblManWIPCompInvBin] WHERE [lngBinId] = @SQlngBinId)
           + (SELECT COUNT(*) FROM [dbo].[tblOrderDocDADTBin] WHERE [lngBinId] = @SQlngBinId)
           + (SELECT COUNT(*) FROM [dbo].[tblOrderDocPGDTBin] WHERE [lngBinId] = @SQlngBinId)
