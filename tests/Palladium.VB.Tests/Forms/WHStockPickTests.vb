@@ -1,6 +1,6 @@
 ' 001's stock pick (frmWHStockPick, the Warehouse panel's Stock Pick item): a sales order's pick
 ' ticket converted, its line picked from its shelf bin into the location's picking bin and
-' recorded, against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+' recorded (adjusted, removed), against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -51,6 +51,19 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub RecordedPickIsRemoved()
+            Dim strCompany As String = MakeCompany()
+            Assert.Equal({"SO-000000001|WIDGET|5.0000|WIDGET", "recorded"}, Pick(strCompany))
+            Assert.Equal({"removed"}, Pick(strCompany, blnRemove:=True))
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                ' The ticket is no longer picked and the 4 are back on their shelf.
+                Assert.Equal("0|0.0000|0", CStr(New SqlCommand("SELECT CAST(CAST(t.bitPicked AS int) AS varchar) + '|' + CAST(d.decQtyPicked AS varchar) + '|' + CAST((SELECT COUNT(*) FROM tblPickTicketsDTBin) AS varchar) FROM tblPickTickets t JOIN tblPickTicketsDT d ON d.strPkTkDocID = t.strPkTkDocID", cn).ExecuteScalar()))
+                Assert.Equal("PICK 0.0000|WIDGET 10.0000", Rows(cn, "SELECT b.strBinCode + ' ' + CAST(e.decOnHand AS varchar) FROM tblInvExtBin e JOIN tblInvLocBin b ON b.lngId = e.lngBinId WHERE e.strPartNumber = 'WIDGET' ORDER BY b.strBinCode"))
+            End Using
+        End Sub
+
         ''' <summary>A customer on credit hold gets no stock pick: the ticket does not load, and recording the empty form is refused.</summary>
         <Fact>
         Public Sub CustomerOnCreditHoldIsRefused()
@@ -98,8 +111,8 @@ Namespace Forms
             Return strCompany
         End Function
 
-        ''' <summary>Opens Stock Pick from the Warehouse panel, converts the ticket (or opens the recorded pick and adjusts it), picks strQty and records; gives the ticket's line as loaded, the errors shown and whether it was recorded.</summary>
-        Private Function Pick(ByVal strCompany As String, Optional ByVal strQty As String = "4", Optional ByVal blnAdjust As Boolean = False) As List(Of String)
+        ''' <summary>Opens Stock Pick from the Warehouse panel, converts the ticket (or opens the recorded pick and adjusts it), picks strQty and records; gives the ticket's line as loaded, the errors shown and whether it was recorded. With blnRemove the recorded pick is opened and removed instead.</summary>
+        Private Function Pick(ByVal strCompany As String, Optional ByVal strQty As String = "4", Optional ByVal blnAdjust As Boolean = False, Optional ByVal blnRemove As Boolean = False) As List(Of String)
             Dim lstShown As New List(Of String)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -108,7 +121,12 @@ Namespace Forms
                                         OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Stock Pick").Tag))
                                     End Using
                                     Using frm As frmWHStockPick = Application.OpenForms.OfType(Of frmWHStockPick)().Single()
-                                        If blnAdjust Then
+                                        If blnRemove Then
+                                            frm.btnOpen.PerformClick()
+                                            frm.mnuFileRemove.PerformClick()
+                                            lstShown.Add(If(frm.btnRecord.Enabled AndAlso CStr(frm.flxSales(1, 1)) = "", "removed", "not removed"))
+                                            Return
+                                        ElseIf blnAdjust Then
                                             frm.btnOpen.PerformClick()
                                             frm.btnAdjust.PerformClick()
                                         Else
@@ -130,6 +148,10 @@ Namespace Forms
                                         picker.flxPicker(1, 0) = True
                                         Invoke(picker, "flxPicker_AfterEdit", picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0))
                                         Invoke(picker, "OK_Button_Click", picker.OK_Button, EventArgs.Empty)
+                                        Return True
+                                    End If
+                                    If blnRemove AndAlso dlg.GetType().Name.Contains("MessageBox") Then
+                                        dlg.DialogResult = DialogResult.Yes
                                         Return True
                                     End If
                                     If Not TypeOf dlg Is frmErrorDialog Then Return False
