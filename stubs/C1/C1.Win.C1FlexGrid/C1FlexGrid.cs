@@ -340,7 +340,7 @@ namespace C1.Win.C1FlexGrid
                 else
                 {
                     foreach (var col in Cols.Items)
-                        col.BoundField = col.Name != null && table.Columns.Contains(col.Name) ? col.Name : null;
+                        col.BoundField = col.Name.Length > 0 && table.Columns.Contains(col.Name) ? col.Name : null;
                 }
                 FillBoundRows();
             }
@@ -410,7 +410,7 @@ namespace C1.Win.C1FlexGrid
                 foreach (var c in Cols.Items)
                 {
                     sb.Append(c.Index).Append('{');
-                    if (c.Name != null) sb.Append("Name:\"").Append(c.Name).Append("\";");
+                    if (c.Name.Length > 0) sb.Append("Name:\"").Append(c.Name).Append("\";");
                     if (Rows.Fixed > 0 && GetData(0, c.Index) != null) sb.Append("Caption:\"").Append(c.Caption).Append("\";");
                     if (c.Width >= 0) sb.Append("Width:").Append(c.Width).Append(';');
                     if (!c.Visible) sb.Append("Visible:False;");

@@ -163,7 +163,8 @@ namespace C1.Win.C1FlexGrid
 
         public override bool IsFixed => Grid != null && _index < Grid.Cols.Fixed;
 
-        public string Name { get => _name; set => _name = value; }
+        /// <summary>The row's or column's name; an empty string when it has none, as the grids' callers compare it.</summary>
+        public string Name { get => _name ?? string.Empty; set => _name = value; }
 
         /// <summary>The text of the column's first fixed row.</summary>
         public string Caption

@@ -206,6 +206,31 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ApprovalsSetupItemSavesAnApproverGroupAndShowsItAgain()
+            ' Purchase approvals in use; the sample company's Administrator may approve purchase orders.
+            AccountsTests.CreateSampleCompany(server, "UPDATE tblCoOpts SET blnPOApprovalsEnable = 1, decPODefaultDocLimit = 5000")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSysVariables.dteSessionDate = #6/15/2026#
+            RunItem("POApprovalsSetup", Function(dlg) False)
+            Dim strGroups As String = Nothing
+            Using frm As frmPOAppSetup = Application.OpenForms.OfType(Of frmPOAppSetup)().Single()
+                DialogPlay.Play(Sub() frm.btnNewUsers.PerformClick(),
+                                Function(dlg)
+                                    Dim group As frmPQApprover = TryCast(dlg, frmPQApprover)
+                                    If group Is Nothing Then Return False
+                                    group.txtGroupName.Text = "Buyers"
+                                    group.lvwAvailableApprovers.Items(0).Checked = True
+                                    group.btnAdd.PerformClick()
+                                    group.btnOk.PerformClick()
+                                    Return True
+                                End Function)
+                ' The group as the set-up reads it back when the approver dialog closes.
+                strGroups = String.Join("|", Enumerable.Range(1, frm.dataTreeApprovers.Rows.Count - 1).Select(Function(i) String.Format("{0} {1:0}", frm.dataTreeApprovers.Item(i, "strGroupName"), frm.dataTreeApprovers.Item(i, "docLimitIncTo"))))
+            End Using
+            Assert.Equal("Buyers 5000", strGroups)
+        End Sub
+
     End Class
 
 End Namespace
