@@ -67,7 +67,7 @@ Partial Public Class frmSalesQuote
     ''' named Palladium cannot capture these type names.
     ''' </summary>
     Private dal As Global.Palladium.DAL.DAL
-    Private crmWinDBCallViewModel As Global.Palladium.ViewModels.CRMWinDBCallViewModel
+    Private crmWinDBCallViewModel As New Global.Palladium.ViewModels.CRMWinDBCallViewModel
 
     Private blnCustStockCodes As Boolean
     Private blnPOApprovalsEnabled As Boolean
@@ -165,10 +165,10 @@ Partial Public Class frmSalesQuote
     Private blnRecordInProgress As Boolean
 
     ''' <summary>
-    ''' Public and mutable: any caller can replace or clear this list between uses, and it is
-    ''' Nothing until assigned.
+    ''' Public and mutable: any caller can replace or clear this list between uses; it starts empty,
+    ''' as the sales and delivery advice forms' lists do (a new quote's first line reads it).
     ''' </summary>
-    Public lstBOM As List(Of Global.Palladium.DAL.InvBOM)
+    Public lstBOM As New List(Of Global.Palladium.DAL.InvBOM)
 
     ''' <summary>
     ''' Public fields, so any caller can set these independently of this form's own logic.

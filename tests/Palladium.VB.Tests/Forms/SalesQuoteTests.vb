@@ -1,0 +1,95 @@
+' 001's freehand quotes (frmSalesQuote): the Accounts Receivable panel's Quotes item opens the quote
+' form, against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class SalesQuoteTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
+        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+            Assert.True(flx.StartEditing(row, col))
+            flx.Editor.Text = strValue
+            flx.FinishEditing(False)
+        End Sub
+
+        Private Shared Function Scalar(ByVal strCompany As String, ByVal strSql As String) As String
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand(strSql, cn)
+                cn.Open()
+                Return String.Format(Globalization.CultureInfo.InvariantCulture, "{0}", cmd.ExecuteScalar())
+            End Using
+        End Function
+
+        <Fact>
+        Public Sub QuoteForBlueBayIsRecordedAndReloadedByItsNumber()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', '', 10, 0, 10, 0, 100, 0, 1)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim strNew As String = Nothing, strQuote As String = Nothing, strReloaded As String = Nothing, blnAsked As Boolean
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Quotes").Tag))
+                                    End Using
+                                    Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                                        strNew = frm.txtDocNumber.Text
+                                        ' What the customer picker's OK leads to; three widgets at 20.00, standard rate.
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        ' The customer has no delivery locations: the ship-to is typed.
+                                        frm.txtShipTo.Text = "12 Harbour Street, Durban"
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "3")
+                                        Edit(frm.flxSales, 1, 8, "20")
+                                        Edit(frm.flxSales, 1, 10, "S")
+                                        frm.btnRecord.PerformClick()
+                                        strQuote = frm.txtDocNumber.Text
+                                    End Using
+                                    ' Reloaded by its number, as the open-quotes report's link opens it.
+                                    Using frm As New frmSalesQuote
+                                        frm.Show()
+                                        frm.LoadDocument(strQuote)
+                                        strReloaded = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0") & "|" & frm.nudTotal.Value.ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "Sales Person is Blank. Do you want to continue?" (the sample company warns).
+                                    If dlg.GetType().Name <> "MessageBoxForm" OrElse blnAsked Then Return False
+                                    blnAsked = True
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' A new quote shows the first quote-system number; recording takes it and moves tblLastIDs on.
+            Assert.Equal("QS-000000001", strNew)
+            Assert.Equal("QS-000000001", strQuote)
+            Assert.Equal("1", Scalar(strCompany, "SELECT MAX(lngQuSysNumber) FROM tblLastIDs"))
+            ' 3 × 20.00 + 15 % tax; a quote posts nothing: stock stays.
+            Assert.Equal("Blue Bay Traders|WIDGET|3|69.00", strReloaded)
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+        End Sub
+
+    End Class
+End Namespace
