@@ -13,6 +13,9 @@ Partial Public Class frmSales
     ''' theirs), the optional fields, the sales tax codes, then a new document.
     ''' </summary>
     Private Sub LoadTheForm()
+        ' The document pickers' period, as the delivery advice and quote forms start theirs.
+        dtePickerStartDate = DateAdd(DateInterval.Month, -1, mSysVariables.dteSessionDate)
+        dtePickerEndDate = mSysVariables.dteCurrentYearEnds
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 

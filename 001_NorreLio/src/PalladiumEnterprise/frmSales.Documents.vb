@@ -596,10 +596,10 @@ Partial Public Class frmSales
             Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, decPriceEaExc, decLineTotExc, decLineTaxAmt, decPriceEaInc, decLineTotInc, strTaxCode, " &
                 "strCurrency, bitIsForeign, decPriceEaExcF, decLineTotExcF, decLineTaxAmtF, decEaIncTaxF, decTotIncTaxF, strInvField1, strInvField2, strInvField3, strInvField4, strInvField5, strInvField6, " &
                 "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, " &
-                "decLineDiscPerc, decLineDiscAmt, decLineDiscAmtF, bitDiscountTax, decStockQty, strStockUnit, decStockQtyRemain, strSalesName, strPartExtendedDesc, bitDelCost) " &
+                "decLineDiscPerc, decLineDiscAmt, decLineDiscAmtF, bitDiscountTax, decStockQty, strStockUnit, decStockQtyRemain, strSalesName, strPartExtendedDesc, bitDelCost, intBillingMethod) " &
                 "VALUES (@SQDoc, @SQLine, @SQPart, @SQLoc, @SQDesc, @SQQty, @SQQty, @SQUnit, @SQType, @SQPriceExc, @SQTotExc, @SQTax, @SQPriceInc, @SQTotInc, @SQTaxCode, " &
                 "@SQCurrency, @SQForeign, @SQPriceExcF, @SQTotExcF, @SQTaxF, @SQPriceIncF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, " &
-                "@SQDiscPerc, @SQDiscAmt, @SQDiscAmtF, 0, @SQStockQty, @SQStockUnit, @SQStockQty, @SQSales, @SQExtDesc, 0)", cn, Trans)
+                "@SQDiscPerc, @SQDiscAmt, @SQDiscAmtF, 0, @SQStockQty, @SQStockUnit, @SQStockQty, @SQSales, @SQExtDesc, 0, 0)", cn, Trans)
             Dim intLine As Integer = 0
             For r As Integer = 1 To flxSales.Rows.Count - 1
                 If Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For

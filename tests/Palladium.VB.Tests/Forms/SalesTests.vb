@@ -32,6 +32,29 @@ Namespace Forms
             End Using
         End Function
 
+        ''' <summary>The sample company with ten widgets in stock and an on-account tender; the session as the invoice tests run it.</summary>
+        Private Function StockedCompany() As String
+            ' Ten widgets (cost 10) in the main store's bin (selling to customers) under a stock account set; a tender on account.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
+                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Return strCompany
+        End Function
+
         <Fact>
         Public Sub SalesItemOpensAnInvoice()
             AccountsTests.CreateSampleCompany(server)
@@ -64,24 +87,7 @@ Namespace Forms
 
         <Fact>
         Public Sub InvoiceForBlueBayIsPostedToItsBalanceTheLedgerAndStock()
-            ' Ten widgets (cost 10) in the main store's bin (selling to customers) under a stock account set; a tender on account.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
-                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-                "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)")
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
-            mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim strCompany As String = StockedCompany()
             Dim strInvoice As String = Nothing, strReloaded As String = Nothing, blnAsked As Boolean
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -125,6 +131,73 @@ Namespace Forms
             Assert.Equal(strTotal, Scalar(strCompany, "SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
             Assert.Equal(strTotal, Scalar(strCompany, "SELECT SUM(E.decDebits) - SUM(E.decCredits) FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001' AND E.intGLNumber = '1100'"))
             Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(E.decDebits) - SUM(E.decCredits) FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001'"))
+        End Sub
+
+        <Fact>
+        Public Sub SalesOrderIsReloadedAndConvertedOntoAnInvoice()
+            ' Blue Bay, in the general category the document picker lists (the sample customers have
+            ' none), gets its invoices from sales orders (its invoice workflow); the sales order form's
+            ' ERP check reads the last synchronisation time (NULL on the sample company).
+            Dim strCompany As String = StockedCompany()
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowSO = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'", cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim strOrder As String = Nothing, strReloaded As String = Nothing, strConverted As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    ' A sales order, as the pending sales orders report opens one; two widgets at 20.00.
+                                    Using frm As New frmSales(frmSales.SalesType.SalesOrder, False, False, False, "", "")
+                                        frm.Show()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 8, "20")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                        strOrder = frm.txtDocNumber.Text
+                                    End Using
+                                    Using frm As New frmSales(frmSales.SalesType.SalesOrder, False, False, False, "", "")
+                                        frm.Show()
+                                        frm.LoadDocument(strOrder)
+                                        strReloaded = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0")
+                                    End Using
+                                    ' The order picked on the invoice's Convert: its open lines come onto the invoice.
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.btnConvert.PerformClick()
+                                        strConverted = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0") & "|" & frm.nudTotal.Value.ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+                                        ' Left unrecorded (discarded on closing): its bin check reads column 77, which the
+                                        ' conversion fills with the billing method, as the order line's row id.
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim picker As frmSalesDocPicker = TryCast(dlg, frmSalesDocPicker)
+                                    If picker IsNot Nothing Then
+                                        If picker.flxPicker.Rows.Count < 2 Then Return False
+                                        picker.flxPicker(1, 0) = True
+                                        picker.GetType().GetMethod("flxPicker_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(picker, {picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0)})
+                                        picker.OK_Button.PerformClick()
+                                        Return True
+                                    End If
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?" and
+                                    ' to discarding the converted invoice.
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("SO-000000001", strOrder)
+            Assert.Equal("Blue Bay Traders|WIDGET|2", strReloaded)
+            ' 2 × 20.00 + 15 % tax; an order posts nothing and its whole quantity stays open.
+            Assert.Equal("Blue Bay Traders|WIDGET|2|46.00", strConverted)
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("2.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
         End Sub
 
     End Class

@@ -6887,7 +6887,8 @@ CREATE TABLE [dbo].[tblOrderDocDADTSerial] (
 )
 GO
 
--- In the order of frmSalesImportExport's positional INSERT (58 values: ... 0, 0, NEWID(), NULL).
+-- In the order of frmSalesImportExport's positional INSERT (58 values: ... 0, 0, NEWID(), NULL);
+-- the last is the container item the conversion loaders read.
 CREATE TABLE [dbo].[tblOrderDocDT] (
     [strOrdDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
@@ -6946,7 +6947,7 @@ CREATE TABLE [dbo].[tblOrderDocDT] (
     [bitDelCost] bit NULL DEFAULT 0,
     [intBillingMethod] int NULL,
     [uidTransactionFieldID] uniqueidentifier NULL,
-    [col58] nvarchar(255) NULL
+    [uidContainerItem] uniqueidentifier NULL
 )
 GO
 
