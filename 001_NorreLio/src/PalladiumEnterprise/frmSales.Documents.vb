@@ -203,9 +203,9 @@ Partial Public Class frmSales
             Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblInvoiceDocDT (strPartNumber, strInvDocID, intLineNo, bitDiscountTax, strPartExtendedDesc, decStockQty, strLocation, strPartDesc, decLineTotInc, strTaxCode, " &
                 "bitDelCost, decQty, decLineTotExc, decCOGS, intType, strSalesName, decLineTaxAmt, strCurrency, decPriceEaExc, strUnit, decPriceEaInc, decLineDiscAmt, bitIsForeign, " &
                 "decPriceEaExcF, decLineDiscAmtF, decLineTaxAmtF, decTotIncTaxF, strInvField1, strInvField2, strInvField3, strInvField4, strInvField5, strInvField6, " &
-                "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, decLineTotExcF) " &
+                "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, decLineTotExcF, strStockUnit) " &
                 "VALUES (@SQPart, @SQDoc, @SQLine, 0, @SQExtDesc, @SQStockQty, @SQLoc, @SQDesc, @SQTotInc, @SQTaxCode, 0, @SQQty, @SQTotExc, 0, @SQType, @SQSales, @SQTax, @SQCurrency, @SQPriceExc, @SQUnit, @SQPriceInc, @SQDiscAmt, @SQForeign, " &
-                "@SQPriceExcF, @SQDiscAmtF, @SQTaxF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, @SQTotExcF)", cn, Trans)
+                "@SQPriceExcF, @SQDiscAmtF, @SQTaxF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, @SQTotExcF, @SQStockUnit)", cn, Trans)
             Dim dicTax As New Dictionary(Of String, Decimal)
             Dim intLine As Integer = 0
             For r As Integer = 1 To flxSales.Rows.Count - 1
@@ -215,7 +215,8 @@ Partial Public Class frmSales
                 ' The line's amount (column 13) is before tax, as CalcTotals adds it to the subtotal.
                 Dim decTotExc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
                 Dim decTax As Decimal = CDec(Val(flxSales(r, COL_TAX_AMT)))
-                Dim decTotInc As Decimal = decTotExc + decTax
+                ' decLineTotInc holds the line amount (column 13) as every loader reads it back into that column.
+                Dim decTotInc As Decimal = decTotExc
                 Dim decStockQty As Decimal = If(IsNumeric(flxSales(r, COL_DOC_QTY)), CDec(flxSales(r, COL_DOC_QTY)), decQty)
                 cmdLine.Parameters.Clear()
                 With cmdLine.Parameters
@@ -250,6 +251,7 @@ Partial Public Class frmSales
                         .AddWithValue("@SQL" & i, CStr(flxSales(r, SalesGridCols.Line1 + i - 1)))
                     Next
                     .AddWithValue("@SQTotExcF", If(blnIsForeign, decTotExc, 0D))
+                    .AddWithValue("@SQStockUnit", CStr(flxSales(r, COL_UNIT_BACKUP)))
                 End With
                 cmdLine.ExecuteNonQuery()
 
@@ -608,7 +610,8 @@ Partial Public Class frmSales
                 ' The line's amount (column 13) is before tax, as CalcTotals adds it to the subtotal.
                 Dim decTotExc As Decimal = CDec(Val(flxSales(r, COL_TOT_EXCL)))
                 Dim decTax As Decimal = CDec(Val(flxSales(r, COL_TAX_AMT)))
-                Dim decTotInc As Decimal = decTotExc + decTax
+                ' decLineTotInc holds the line amount (column 13) as every loader reads it back into that column.
+                Dim decTotInc As Decimal = decTotExc
                 Dim decPriceInc As Decimal = CDec(Val(flxSales(r, COL_SEL_PRICE)))
                 cmdLine.Parameters.Clear()
                 With cmdLine.Parameters

@@ -200,5 +200,50 @@ Namespace Forms
             Assert.Equal("2.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
         End Sub
 
+        <Fact>
+        Public Sub InvoiceCreditedIsReloadedAndTakesBackStockAndBalance()
+            Dim strCompany As String = StockedCompany()
+            Dim strCredit As String = Nothing, strReloaded As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 8, "20")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                        ' The posted invoice's Credit loads it as a credit note, which is recorded.
+                                        frm.btnCredit.PerformClick()
+                                        frm.btnRecord.PerformClick()
+                                        strCredit = frm.txtDocNumber.Text
+                                    End Using
+                                    Using frm As New frmSales(frmSales.SalesType.CreditNote, False, False, False, "", "")
+                                        frm.Show()
+                                        frm.LoadInv(strCredit)
+                                        strReloaded = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0")
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("CN-000000001", strCredit)
+            Assert.Equal("Blue Bay Traders|WIDGET|-2", strReloaded)
+            ' The widgets are back in stock and Blue Bay owes nothing.
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+        End Sub
+
     End Class
 End Namespace

@@ -4703,8 +4703,8 @@ CREATE TABLE [dbo].[tblInvoiceDoc] (
     [strEmail] nvarchar(255) NULL,
     [bitNewsSubscribed] bit NULL DEFAULT 0,
     [col78] nvarchar(255) NULL,
-    [col79] nvarchar(255) NULL,
-    [col80] nvarchar(255) NULL
+    [strStoreNumber] nvarchar(100) NULL,
+    [strEDI] nvarchar(100) NULL
 )
 GO
 
@@ -4770,7 +4770,8 @@ CREATE TABLE [dbo].[tblInvoiceDocDT] (
     [strLineField11] nvarchar(100) NULL,
     [strLineField12] nvarchar(100) NULL,
     [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
-    [decItemWeight] decimal(19,4) NULL DEFAULT 0
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL
 )
 GO
 
