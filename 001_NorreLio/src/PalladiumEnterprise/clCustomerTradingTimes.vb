@@ -81,10 +81,10 @@ Public Class clCustomerTradingTimes
                             _clCustomerTradingTimes.lngCustEnqId = CType(dr.GetValue(dr.GetOrdinal("lngCustEnqId")), Decimal)
                             _clCustomerTradingTimes.strCustName = CType(dr.GetValue(dr.GetOrdinal("strCustName")), String)
                             _clCustomerTradingTimes.strDay = CType(dr.GetValue(dr.GetOrdinal("strDay")), String)
-                            ' The text form of the time column, such as 08:30:00, parses to 8
-                            ' hours 30 minutes.
-                            _clCustomerTradingTimes.dteFromTime = TimeSpan.Parse(dr.GetValue(dr.GetOrdinal("dteFromTime")).ToString())
-                            _clCustomerTradingTimes.dteToTime = TimeSpan.Parse(dr.GetValue(dr.GetOrdinal("dteToTime")).ToString())
+                            ' The hours are kept as times of day in datetime columns: 08:30 on any
+                            ' day gives 8 hours 30 minutes.
+                            _clCustomerTradingTimes.dteFromTime = CDate(dr.GetValue(dr.GetOrdinal("dteFromTime"))).TimeOfDay
+                            _clCustomerTradingTimes.dteToTime = CDate(dr.GetValue(dr.GetOrdinal("dteToTime"))).TimeOfDay
                             _clCustomerTradingTimes.strEnqType = CType(dr.GetValue(dr.GetOrdinal("strEnqType")), String)
                             ' bitEnabled is read as Decimal, so any nonzero value gives True.
                             _clCustomerTradingTimes.blnEnabled = Convert.ToBoolean(CType(dr.GetValue(dr.GetOrdinal("bitEnabled")), Decimal))
@@ -185,8 +185,8 @@ Public Class clCustomerTradingTimes
                         clCustomerTradingTime.lngCustEnqId = CDec(r("lngCustEnqId"))
                         clCustomerTradingTime.strCustName = CStr(r("strCustName"))
                         clCustomerTradingTime.strDay = CStr(r("strDay"))
-                        clCustomerTradingTime.dteFromTime = TimeSpan.Parse(r("dteFromTime").ToString())
-                        clCustomerTradingTime.dteToTime = TimeSpan.Parse(r("dteToTime").ToString())
+                        clCustomerTradingTime.dteFromTime = CDate(r("dteFromTime")).TimeOfDay
+                        clCustomerTradingTime.dteToTime = CDate(r("dteToTime")).TimeOfDay
                         clCustomerTradingTime.strEnqType = CStr(r("strEnqType"))
                         ' The mapping matches Find. A row that fails conversion drops the
                         ' remaining rows and is reported by the dialog below.

@@ -87,8 +87,18 @@ Namespace Forms
 
         <Fact>
         Public Sub InvoiceForBlueBayIsPostedToItsBalanceTheLedgerAndStock()
+            ' Blue Bay takes deliveries every day (its trading times), so its required date is not questioned.
             Dim strCompany As String = StockedCompany()
-            Dim strInvoice As String = Nothing, strReloaded As String = Nothing, blnAsked As Boolean
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("INSERT INTO tblCustomerTradingTimes (strCustName, strEnqType, strDay, bitEnabled, dteFromTime, dteToTime) VALUES (@Cust, 'DELIVERY', @Day, 1, '1900-01-01 08:00', '1900-01-01 17:00')", cn)
+                cn.Open()
+                cmd.Parameters.AddWithValue("@Cust", "Blue Bay Traders")
+                cmd.Parameters.Add("@Day", SqlDbType.NVarChar)
+                For Each strDay As String In [Enum].GetNames(GetType(DayOfWeek))
+                    cmd.Parameters("@Day").Value = strDay.ToLowerInvariant()
+                    cmd.ExecuteNonQuery()
+                Next
+            End Using
+            Dim strInvoice As String = Nothing, strReloaded As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -114,13 +124,7 @@ Namespace Forms
                                         strReloaded = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0")
                                     End Using
                                 End Sub,
-                                Function(dlg)
-                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?" (none is set up).
-                                    If dlg.GetType().Name <> "MessageBoxForm" OrElse blnAsked Then Return False
-                                    blnAsked = True
-                                    dlg.DialogResult = DialogResult.Yes
-                                    Return True
-                                End Function)
+                                Function(dlg) False)
                 mSystemVariables.MainForm = Nothing
             End Using
             Assert.Equal("IN-000000001", strInvoice)
