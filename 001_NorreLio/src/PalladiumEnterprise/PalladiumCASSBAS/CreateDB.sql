@@ -4730,8 +4730,8 @@ CREATE TABLE [dbo].[tblInvoiceDoc] (
     [strEmail] nvarchar(255) NULL,
     [bitNewsSubscribed] bit NULL DEFAULT 0,
     [col78] nvarchar(255) NULL,
-    [col79] nvarchar(255) NULL,
-    [col80] nvarchar(255) NULL
+    [strStoreNumber] nvarchar(100) NULL,
+    [strEDI] nvarchar(100) NULL
 )
 GO
 
@@ -4797,7 +4797,8 @@ CREATE TABLE [dbo].[tblInvoiceDocDT] (
     [strLineField11] nvarchar(100) NULL,
     [strLineField12] nvarchar(100) NULL,
     [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
-    [decItemWeight] decimal(19,4) NULL DEFAULT 0
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [strStockUnit] nvarchar(100) NULL
 )
 GO
 
@@ -6914,7 +6915,8 @@ CREATE TABLE [dbo].[tblOrderDocDADTSerial] (
 )
 GO
 
--- In the order of frmSalesImportExport's positional INSERT (58 values: ... 0, 0, NEWID(), NULL).
+-- In the order of frmSalesImportExport's positional INSERT (58 values: ... 0, 0, NEWID(), NULL);
+-- the last is the container item the conversion loaders read.
 CREATE TABLE [dbo].[tblOrderDocDT] (
     [strOrdDocID] nvarchar(100) NULL,
     [intLineNo] int NULL,
@@ -6973,7 +6975,7 @@ CREATE TABLE [dbo].[tblOrderDocDT] (
     [bitDelCost] bit NULL DEFAULT 0,
     [intBillingMethod] int NULL,
     [uidTransactionFieldID] uniqueidentifier NULL,
-    [col58] nvarchar(255) NULL
+    [uidContainerItem] uniqueidentifier NULL
 )
 GO
 
@@ -7276,7 +7278,35 @@ CREATE TABLE [dbo].[tblOrderDocQ] (
     [decSubTotal] decimal(19,4) NULL DEFAULT 0,
     [decVAT] decimal(19,4) NULL DEFAULT 0,
     [decSubTotalF] decimal(19,4) NULL DEFAULT 0,
-    [decVATF] decimal(19,4) NULL DEFAULT 0
+    [decVATF] decimal(19,4) NULL DEFAULT 0,
+    [strNotes] nvarchar(max) NULL,
+    [strAddInfo] nvarchar(max) NULL,
+    [decExchange] decimal(19,4) NULL DEFAULT 0,
+    [strTerm] nvarchar(100) NULL,
+    [intDept] int NULL,
+    [strField1] nvarchar(100) NULL,
+    [strField2] nvarchar(100) NULL,
+    [strField3] nvarchar(100) NULL,
+    [strField4] nvarchar(100) NULL,
+    [strField5] nvarchar(100) NULL,
+    [strField6] nvarchar(100) NULL,
+    [strField7] nvarchar(100) NULL,
+    [strField8] nvarchar(100) NULL,
+    [strField9] nvarchar(100) NULL,
+    [strField10] nvarchar(100) NULL,
+    [strField11] nvarchar(100) NULL,
+    [strField12] nvarchar(100) NULL,
+    [decTotalCost] decimal(19,4) NULL DEFAULT 0,
+    [decTotalMarkup] decimal(19,4) NULL DEFAULT 0,
+    [decDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strStatusTypeCode] nvarchar(100) NULL,
+    [decTotalWeight] decimal(19,4) NULL DEFAULT 0,
+    [decTotalVolWeight] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCost] decimal(19,4) NULL DEFAULT 0,
+    [decDeliveryCostF] decimal(19,4) NULL DEFAULT 0,
+    [strDelMethodCode] nvarchar(100) NULL
 )
 GO
 
@@ -7298,7 +7328,43 @@ CREATE TABLE [dbo].[tblOrderDocQDT] (
     [intBillingMethod] int NULL,
     [bitDelCost] bit NULL DEFAULT 0,
     [strSalesName] nvarchar(255) NULL,
-    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0
+    [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
+    [strLocation] nvarchar(100) NULL,
+    [decCost] decimal(19,4) NULL DEFAULT 0,
+    [decMarkUp] decimal(19,4) NULL DEFAULT 0,
+    [decPriceEaInc] decimal(19,4) NULL DEFAULT 0,
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [imgTaxObj] varbinary(max) NULL,
+    [decTotalCost] decimal(19,4) NULL DEFAULT 0,
+    [strInvField1] nvarchar(100) NULL,
+    [strInvField2] nvarchar(100) NULL,
+    [strInvField3] nvarchar(100) NULL,
+    [strInvField4] nvarchar(100) NULL,
+    [strInvField5] nvarchar(100) NULL,
+    [strInvField6] nvarchar(100) NULL,
+    [strLineField1] nvarchar(100) NULL,
+    [strLineField2] nvarchar(100) NULL,
+    [strLineField3] nvarchar(100) NULL,
+    [strLineField4] nvarchar(100) NULL,
+    [strLineField5] nvarchar(100) NULL,
+    [strLineField6] nvarchar(100) NULL,
+    [strLineField7] nvarchar(100) NULL,
+    [strLineField8] nvarchar(100) NULL,
+    [strLineField9] nvarchar(100) NULL,
+    [strLineField10] nvarchar(100) NULL,
+    [strLineField11] nvarchar(100) NULL,
+    [strLineField12] nvarchar(100) NULL,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strVendName] nvarchar(255) NULL,
+    [strPartExtendedDesc] nvarchar(max) NULL,
+    [decItemWeight] decimal(19,4) NULL DEFAULT 0,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [bitContainerItem] bit NULL DEFAULT 0,
+    [uidContainerItem] uniqueidentifier NULL,
+    [bitDiscountTax] bit NULL DEFAULT 0,
+    [strCurrency] nvarchar(100) NULL
 )
 GO
 
