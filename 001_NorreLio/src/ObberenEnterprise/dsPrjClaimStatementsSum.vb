@@ -8,11 +8,26 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class dsPrjClaimStatementsSum
     Inherits System.Data.DataSet
 
-    Private ReadOnly _tblSalesOrdersSUM As System.Data.DataTable
+    Private ReadOnly _tblSalesOrdersSUM As tblSalesOrdersSUMDataTable
+
+    ''' <summary>The statement's table; Count is its number of rows, as the report's caller reads it.</summary>
+    Public Class tblSalesOrdersSUMDataTable
+        Inherits System.Data.DataTable
+
+        Public Sub New()
+            MyBase.New("tblSalesOrdersSUM")
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+    End Class
 
     Public Sub New()
         Me.DataSetName = "dsPrjClaimStatementsSum"
-        _tblSalesOrdersSUM = New System.Data.DataTable("tblSalesOrdersSUM")
+        _tblSalesOrdersSUM = New tblSalesOrdersSUMDataTable()
         _tblSalesOrdersSUM.Columns.Add("strProjNumber", GetType(String))
         _tblSalesOrdersSUM.Columns.Add("strDocID", GetType(String))
         _tblSalesOrdersSUM.Columns.Add("strReference", GetType(String))
@@ -25,7 +40,7 @@ Public Class dsPrjClaimStatementsSum
         Me.Tables.Add(_tblSalesOrdersSUM)
     End Sub
 
-    Public ReadOnly Property tblSalesOrdersSUM As System.Data.DataTable
+    Public ReadOnly Property tblSalesOrdersSUM As tblSalesOrdersSUMDataTable
         Get
             Return _tblSalesOrdersSUM
         End Get
