@@ -1,0 +1,115 @@
+' 001's stock reports, each viewer opened as its report list opens it and run from its setup on the
+' sample company (CreateDB + InstallCompany): 6 widgets (60.00) in the main store and 4 (40.00) in
+' the branch; a receipt of 10 (100.00) and a sale of 4 (40.00 at cost) posted to the stock
+' movements. The reports' figures agree with them.
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Reports
+
+    <Collection("VBSqlServer")>
+    Public Class StockReportsTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        Private Sub CreateStock(ParamArray strExtraSql() As String)
+            Dim lst As New List(Of String) From {
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc) VALUES ('MAIN', 0, 'Main store'), ('BRANCH', 0, 'Branch')",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAvail, decValue) VALUES ('WIDGET', 'MAIN', 6, 6, 60), ('WIDGET', 'BRANCH', 4, 4, 40)",
+                "UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (1, '2026-06-01', 2, 'PI-000000001', 'Acme Supplies', 1, 'Administrator'), (2, '2026-06-10', 1, 'INV-000000001', 'Blue Bay Traders', 2, 'Administrator')",
+                "INSERT INTO tblInvTrackingDT (lngInvTrackID, intLineNo, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, decRevenue) VALUES " &
+                "(1, 1, 'WIDGET', 'MAIN', 10, 100, 10, 0, 100, 0, 0), (2, 1, 'WIDGET', 'MAIN', -4, -40, 0, 4, 0, 40, 60)"}
+            lst.AddRange(strExtraSql)
+            ReceivablesPayablesReportsTests.CreateSample(server, lst.ToArray())
+        End Sub
+
+        ''' <summary>Runs a viewer from its setup; its report's data set table comes back.</summary>
+        Private Shared Function Run(Of TViewer As {Form, New}, TSetup As Form)(ByVal choose As Action(Of TSetup), ByVal read As Func(Of TViewer, DataTable)) As DataRow()
+            Using main As New frmMain, frm As New TViewer
+                mSystemVariables.MainForm = main
+                Try
+                    Dim strError As String = ReportSetupRun.ShowWithSetup(Of TSetup)(frm, choose)
+                    Assert.True(strError Is Nothing, GetType(TViewer).Name & ": " & strError)
+                    Return read(frm).Rows.Cast(Of DataRow)().ToArray()
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Function
+
+        Private Shared Sub Pick(ByVal lvw As ListView, ParamArray strTexts() As String)
+            For Each i As ListViewItem In lvw.Items
+                i.Selected = strTexts.Contains(i.Text)
+            Next
+        End Sub
+
+        Private Shared Function Text(ByVal rows As DataRow(), ByVal strFormat As String, ParamArray strColumns() As String) As String()
+            Return rows.Select(Function(r) String.Format(strFormat, strColumns.Select(Function(c) r(c)).ToArray())).ToArray()
+        End Function
+
+        <Fact>
+        Public Sub ValuationAgreesWithTheStockOnHand()
+            CreateStock()
+            ' Current valuation, summary by category: the item over all stores at its average cost.
+            Dim rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(
+                Sub(s)
+                    s.optCurrent.Checked = True
+                    s.optSummary.Checked = True
+                    s.optCategory.Checked = True
+                    Pick(s.lvwItems, "GEN")
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvSynSum)(f, "aReport").DsInvSynSum1.Tables("tblInvSyn"))
+            Assert.Equal({"WIDGET 10.00 10.00 100.00 GEN"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00} {4}", "PartNumber", "OnHand", "UnitCost", "Value", "Grouping"))
+            ' The detail lists each store.
+            rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(
+                Sub(s)
+                    s.optCurrent.Checked = True
+                    s.optDetail.Checked = True
+                    s.optCategory.Checked = True
+                    Pick(s.lvwItems, "GEN")
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvSyn)(f, "aReportDT").DsInvSyn1.Tables("tblInvSyn"))
+            Assert.Equal({"BRANCH 4.00 40.00", "MAIN 6.00 60.00"}, Text(rows, "{0} {1:0.00} {2:0.00}", "Location", "OnHand", "Value").OrderBy(Function(s) s, StringComparer.Ordinal))
+            ' By location, the branch alone.
+            rows = Run(Of frmRptInvSynLoc, frmRptInvSynLocSetup)(
+                Sub(s)
+                    s.optCurrent.Checked = True
+                    s.optItems.Checked = True
+                    Pick(s.lvwItems, "WIDGET")
+                    s.optSelected.Checked = True
+                    Pick(s.lvwLocations, "BRANCH")
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvSynSum)(f, "aReport").DsInvSynSum1.Tables("tblInvSyn"))
+            Assert.Equal({"WIDGET BRANCH 4.00 10.00 40.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00}", "PartNumber", "LocName", "OnHand", "UnitCost", "Value"))
+        End Sub
+
+        <Fact>
+        Public Sub TransactionsAddUpTheMovements()
+            CreateStock()
+            Dim rows = Run(Of frmRptInvTrans, frmRptInvTransSetup)(
+                Sub(s)
+                    s.optSummary.Checked = True
+                    s.optItem.Checked = True
+                    Pick(s.lvwItems, "WIDGET")
+                    s.dtpStart.Value = #1/1/2026#
+                    s.dtpFinish.Value = #12/31/2026#
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvTransSummary)(f, "aReport").DsInvTransSum1.Tables("tblInvTrans"))
+            Assert.Equal({"1 1 0.00 4.00 0.00 40.00", "2 1 10.00 0.00 100.00 0.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00} {5:0.00}", "Module", "NoTrans", "QtyIn", "QtyOut", "ValueIn", "ValueOut").OrderBy(Function(s) s, StringComparer.Ordinal))
+            rows = Run(Of frmRptInvTrans, frmRptInvTransSetup)(
+                Sub(s)
+                    s.optDetail.Checked = True
+                    s.optItem.Checked = True
+                    Pick(s.lvwItems, "WIDGET")
+                    s.dtpStart.Value = #1/1/2026#
+                    s.dtpFinish.Value = #12/31/2026#
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvTrans)(f, "aReportDT").DsInvTrans1.Tables("tblInvTrans"))
+            Assert.Equal({"PI-000000001 10.00 100.00", "INV-000000001 -4.00 -40.00"}, rows.Select(Function(r) String.Format("{0} {1:0.00} {2:0.00}", r("Source"), CDec(r("QtyIn")) - CDec(r("QtyOut")), CDec(r("ValueIn")) - CDec(r("ValueOut")))).ToArray())
+        End Sub
+
+    End Class
+
+End Namespace
