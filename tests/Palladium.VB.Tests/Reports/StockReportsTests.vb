@@ -110,6 +110,52 @@ Namespace Reports
             Assert.Equal({"PI-000000001 10.00 100.00", "INV-000000001 -4.00 -40.00"}, rows.Select(Function(r) String.Format("{0} {1:0.00} {2:0.00}", r("Source"), CDec(r("QtyIn")) - CDec(r("QtyOut")), CDec(r("ValueIn")) - CDec(r("ValueOut")))).ToArray())
         End Sub
 
+        <Fact>
+        Public Sub ShipmentsShowWhatWasShippedAndWhatRemains()
+            ' Shipment SH1 takes 3 of the 4 widgets still to ship on INV1 and both gadgets on INV2. The
+            ' setup lists the customers of a category (as the customer card files them).
+            CreateStock("UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
+                "INSERT INTO tblShipments (strShpDocID, dteJournalDate, dteRequired, strCustName, strReference, strType, strTrackingNo, strWayBillNo) VALUES ('SH-000000001', '2026-06-12', '2026-06-14', 'Blue Bay Traders', 'Order 77', 'Road', 'T1', 'W1')",
+                "INSERT INTO tblShipmentsDT (strShpDocID, strInvDocID, intLineNo, strPartNumber, strPartDesc, decInvRemQty, decShpQty, strCustName) VALUES " &
+                "('SH-000000001', 'INV-000000001', 1, 'WIDGET', 'Widget', 4, 3, 'Blue Bay Traders'), ('SH-000000001', 'INV-000000002', 1, 'GADGET', 'Gadget', 2, 2, 'Blue Bay Traders')")
+            Using main As New frmMain, wh As New frmMain_Warehouse
+                mSystemVariables.MainForm = main
+                Try
+                    Using frm = ReceivablesPayablesReportsTests.OpenReport(Of frmRptShipment, frmRptShipmentSetup)(wh, "Shipments",
+                        Sub(s)
+                            s.optCustomer.Checked = True
+                            s.optDetail.Checked = True
+                            s.dtpStart.Value = #6/1/2026#
+                            s.dtpFinish.Value = #6/30/2026#
+                            Pick(s.lvwFilter, "Blue Bay Traders")
+                        End Sub)
+                        Dim ds As DataSet = ReportSetupRun.Field(Of arShipment)(frm, "aReportDT").DsShipment1
+                        Assert.Equal({"INV-000000001 WIDGET 3.00 1.00", "INV-000000002 GADGET 2.00 0.00"}, Text(ds.Tables("tblShipments").Rows.Cast(Of DataRow)().ToArray(), "{0} {1} {2:0.00} {3:0.00}", "strDocID", "strPartNumber", "decShpQty", "decRemainQty"))
+                        Assert.Equal({"GADGET 2.00", "WIDGET 3.00"}, Text(ds.Tables("tblSummary").Rows.Cast(Of DataRow)().ToArray(), "{0} {1:0.00}", "strPartNumber", "decShpQty"))
+                        Assert.True(frm.Viewer1.Document.Pages.Count > 0)
+                    End Using
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ProductionScheduleShowsWhatIsStillToMake()
+            ' P1 wants 10 widgets and has made 6; P2 is completed.
+            CreateStock(
+                "INSERT INTO tblProductionSchedule (strProdNumber, strPartNumber, decReqQty, decManQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, strAsmDocID) VALUES " &
+                "('P1', 'WIDGET', 10, 6, 'MAIN', '2026-06-01', '2026-06-20', 0, 0, ''), ('P2', 'GADGET', 5, 5, 'MAIN', '2026-06-02', '2026-06-10', 0, 1, 'ASM-1')")
+            Dim rows = Run(Of frmRptInvProductionSchedule, frmRptInvProductionScheduleSetup)(
+                Sub(s)
+                    s.optSummary.Checked = True
+                    s.optPending.Checked = True
+                    s.dtpStart.Value = #6/1/2026#
+                    s.dtpFinish.Value = #6/30/2026#
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvProductionScheduleSum)(f, "aReport").DsInvProductionScheduleSum1.Tables("tblProductionSchedule"))
+            Assert.Equal({"P1 WIDGET Assemble 10.00 6.00 4.00"}, Text(rows, "{0} {1} {2} {3:0.00} {4:0.00} {5:0.00}", "strProdNumber", "strPartNumber", "strAssemble", "intReqQty", "intManQty", "intVariance"))
+        End Sub
+
     End Class
 
 End Namespace
