@@ -31,8 +31,8 @@ Namespace Reports
         End Sub
 
         ''' <summary>Runs a viewer from its setup; its report's data set table comes back.</summary>
-        Private Shared Function Run(Of TViewer As {Form, New}, TSetup As Form)(ByVal choose As Action(Of TSetup), ByVal read As Func(Of TViewer, DataTable)) As DataRow()
-            Using main As New frmMain, frm As New TViewer
+        Private Shared Function Run(Of TViewer As Form, TSetup As Form)(ByVal frm As TViewer, ByVal choose As Action(Of TSetup), ByVal read As Func(Of TViewer, DataTable)) As DataRow()
+            Using main As New frmMain
                 mSystemVariables.MainForm = main
                 Try
                     Dim strError As String = ReportSetupRun.ShowWithSetup(Of TSetup)(frm, choose)
@@ -40,6 +40,7 @@ Namespace Reports
                     Return read(frm).Rows.Cast(Of DataRow)().ToArray()
                 Finally
                     mSystemVariables.MainForm = Nothing
+                    frm.Dispose()
                 End Try
             End Using
         End Function
@@ -58,7 +59,7 @@ Namespace Reports
         Public Sub ValuationAgreesWithTheStockOnHand()
             CreateStock()
             ' Current valuation, summary by category: the item over all stores at its average cost.
-            Dim rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(
+            Dim rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(New frmRptInvSyn,
                 Sub(s)
                     s.optCurrent.Checked = True
                     s.optSummary.Checked = True
@@ -67,7 +68,7 @@ Namespace Reports
                 End Sub, Function(f) ReportSetupRun.Field(Of arInvSynSum)(f, "aReport").DsInvSynSum1.Tables("tblInvSyn"))
             Assert.Equal({"WIDGET 10.00 10.00 100.00 GEN"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00} {4}", "PartNumber", "OnHand", "UnitCost", "Value", "Grouping"))
             ' The detail lists each store.
-            rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(
+            rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(New frmRptInvSyn,
                 Sub(s)
                     s.optCurrent.Checked = True
                     s.optDetail.Checked = True
@@ -76,7 +77,7 @@ Namespace Reports
                 End Sub, Function(f) ReportSetupRun.Field(Of arInvSyn)(f, "aReportDT").DsInvSyn1.Tables("tblInvSyn"))
             Assert.Equal({"BRANCH 4.00 40.00", "MAIN 6.00 60.00"}, Text(rows, "{0} {1:0.00} {2:0.00}", "Location", "OnHand", "Value").OrderBy(Function(s) s, StringComparer.Ordinal))
             ' By location, the branch alone.
-            rows = Run(Of frmRptInvSynLoc, frmRptInvSynLocSetup)(
+            rows = Run(Of frmRptInvSynLoc, frmRptInvSynLocSetup)(New frmRptInvSynLoc,
                 Sub(s)
                     s.optCurrent.Checked = True
                     s.optItems.Checked = True
@@ -90,7 +91,7 @@ Namespace Reports
         <Fact>
         Public Sub TransactionsAddUpTheMovements()
             CreateStock()
-            Dim rows = Run(Of frmRptInvTrans, frmRptInvTransSetup)(
+            Dim rows = Run(Of frmRptInvTrans, frmRptInvTransSetup)(New frmRptInvTrans,
                 Sub(s)
                     s.optSummary.Checked = True
                     s.optItem.Checked = True
@@ -99,7 +100,7 @@ Namespace Reports
                     s.dtpFinish.Value = #12/31/2026#
                 End Sub, Function(f) ReportSetupRun.Field(Of arInvTransSummary)(f, "aReport").DsInvTransSum1.Tables("tblInvTrans"))
             Assert.Equal({"1 1 0.00 4.00 0.00 40.00", "2 1 10.00 0.00 100.00 0.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00} {5:0.00}", "Module", "NoTrans", "QtyIn", "QtyOut", "ValueIn", "ValueOut").OrderBy(Function(s) s, StringComparer.Ordinal))
-            rows = Run(Of frmRptInvTrans, frmRptInvTransSetup)(
+            rows = Run(Of frmRptInvTrans, frmRptInvTransSetup)(New frmRptInvTrans,
                 Sub(s)
                     s.optDetail.Checked = True
                     s.optItem.Checked = True
@@ -146,7 +147,7 @@ Namespace Reports
             CreateStock(
                 "INSERT INTO tblProductionSchedule (strProdNumber, strPartNumber, decReqQty, decManQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, strAsmDocID) VALUES " &
                 "('P1', 'WIDGET', 10, 6, 'MAIN', '2026-06-01', '2026-06-20', 0, 0, ''), ('P2', 'GADGET', 5, 5, 'MAIN', '2026-06-02', '2026-06-10', 0, 1, 'ASM-1')")
-            Dim rows = Run(Of frmRptInvProductionSchedule, frmRptInvProductionScheduleSetup)(
+            Dim rows = Run(Of frmRptInvProductionSchedule, frmRptInvProductionScheduleSetup)(New frmRptInvProductionSchedule,
                 Sub(s)
                     s.optSummary.Checked = True
                     s.optPending.Checked = True
@@ -154,6 +155,28 @@ Namespace Reports
                     s.dtpFinish.Value = #6/30/2026#
                 End Sub, Function(f) ReportSetupRun.Field(Of arInvProductionScheduleSum)(f, "aReport").DsInvProductionScheduleSum1.Tables("tblProductionSchedule"))
             Assert.Equal({"P1 WIDGET Assemble 10.00 6.00 4.00"}, Text(rows, "{0} {1} {2} {3:0.00} {4:0.00} {5:0.00}", "strProdNumber", "strPartNumber", "strAssemble", "intReqQty", "intManQty", "intVariance"))
+        End Sub
+
+        <Fact>
+        Public Sub PendingApprovalsShowWhatAwaitsPayingAndApproving()
+            ' Acme's invoice PI1 (230.00 owing) is approved for 200.00 less a 5.00 discount, not yet
+            ' paid; order PO1 (115.00) waits for the Administrator in the Managers group.
+            CreateStock(
+                "INSERT INTO tblVendPayApproval (strUserName, dteJournalDate, strCurrency, strVendName, decTotal, bitIsForeign) VALUES ('Administrator', '2026-06-14', 'ZAR', 'Acme Supplies', 200, 0)",
+                "INSERT INTO tblVendPayApprovalDT (lngID, lngVendPayApprovalID, strInvDepNumber, strInvPDocID, dteJournalDate, decOrgAmount, decAmount, decDiscount, bitPaid) VALUES (0, 1, 'A-1001', 'PI-000000001', '2026-06-01', 230, 200, 5, 0)",
+                "INSERT INTO tblOrderDocP (strOrdPDocID, intDocType, bitCleared, strVendName, dteJournalDate, dteRequired, decTotal) VALUES ('PO-000000001', 2, 0, 'Acme Supplies', '2026-06-03', '2026-06-20', 115)",
+                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, decBuyQty) VALUES ('PO-000000001', 1, 'WIDGET', 10)",
+                "INSERT INTO tblPQApprovalsGroup (strGroupName, bitInactive, intApproverType, intNotificationOrder) VALUES ('Managers', 0, 0, 1)",
+                "INSERT INTO tblOrdersDocP_POApprovals (strOrdPDocID, intGroupId) VALUES ('PO-000000001', 1)",
+                "INSERT INTO tblPQApprovalsUserTracking (intApprovalStatus, strOrdPDocID, intGroupId, strUserName, rowUpdated) VALUES (0, 'PO-000000001', 1, 'Administrator', '2026-06-04')")
+            Dim rows = Run(Of frmRptPendingPayApproval, frmRptPendingPayApprovalSetup)(New frmRptPendingPayApproval,
+                Sub(s) Pick(s.lvwNames, "Acme Supplies"),
+                Function(f) ReportSetupRun.Field(Of arPendingPayApproval)(f, "aReportDT").DsPendingPaymentApproval1.Tables("tblPendingPayApprovalDetail"))
+            Assert.Equal({"PI-000000001 230.00 230.00 5.00 200.00"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00} {4:0.00}", "strInvPDocID", "decOrgAmount", "decOweAmount", "decDiscount", "decAmount"))
+            rows = Run(Of frmRptPendingPOApprovals, frmRptPendingPOApprovalsSetup)(New frmRptPendingPOApprovals,
+                Sub(s) s.optAll.Checked = True,
+                Function(f) DirectCast(ReportSetupRun.Field(Of arPendingApprovalsPO)(f, "aReportDT").DataSource, DataSet).Tables("tblPendingApprovalsPurchaseO"))
+            Assert.Equal({"Managers PO-000000001 115.00 Administrator Pending"}, Text(rows, "{0} {1} {2:0.00} {3} {4}", "Name", "DocNumber", "Total", "Approver", "ApprovalStatus"))
         End Sub
 
     End Class
