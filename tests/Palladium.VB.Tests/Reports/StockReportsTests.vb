@@ -179,6 +179,32 @@ Namespace Reports
             Assert.Equal({"Managers PO-000000001 115.00 Administrator Pending"}, Text(rows, "{0} {1} {2:0.00} {3} {4}", "Name", "DocNumber", "Total", "Approver", "ApprovalStatus"))
         End Sub
 
+        <Fact>
+        Public Sub RequisitionsShowWhatIsOpenAndWhatWasIssued()
+            ' REQ1 asks the main store for 5 widgets (50.00); REQ2 is cleared. ISS1 issued 4 of the
+            ' 5 budgeted (40.00).
+            CreateStock(
+                "INSERT INTO tblInvIntReqDoc (strInvIntReqDocID, strLocName, dteJournalDate, bitCleared) VALUES ('REQ-000000001', 'MAIN', '2026-06-05', 0), ('REQ-000000002', 'MAIN', '2026-06-06', 1)",
+                "INSERT INTO tblInvIntReqDocDT (strInvIntReqDocID, intLineNo, strPartNumber, decQty, decUnitCost, decAmount) VALUES ('REQ-000000001', 1, 'WIDGET', 5, 10, 50), ('REQ-000000002', 1, 'WIDGET', 2, 10, 20)",
+                "INSERT INTO tblInvIssReqDoc (strInvIssReqDocID, strLocName, dteJournalDate, bitCleared) VALUES ('ISS-000000001', 'MAIN', '2026-06-07', 0)",
+                "INSERT INTO tblInvIssReqDocDT (strInvIssReqDocID, intLineNo, strPartNumber, decBudgetQty, decQty, decUnitCost, decAmount, strNonBudgetRefNo) VALUES ('ISS-000000001', 1, 'WIDGET', 5, 4, 10, 40, '')")
+            Dim choose = Function(blnOpen As Boolean) New Action(Of frmRptInvOpenReqSetup)(
+                Sub(s)
+                    If blnOpen Then s.optOpenReq.Checked = True Else s.optIssueReq.Checked = True
+                    s.optFilterByLocation.Checked = True
+                    s.optSelected.Checked = True
+                    Pick(s.lvwNames, "MAIN")
+                    s.dtpStart.Value = #6/1/2026#
+                    s.dtpFinish.Value = #6/30/2026#
+                End Sub)
+            Dim rows = Run(Of frmRptInvOpenReq, frmRptInvOpenReqSetup)(New frmRptInvOpenReq, choose(True),
+                Function(f) ReportSetupRun.Field(Of arOpenReq)(f, "aReport").DsInvIssue1.Tables("tblInvIssue"))
+            Assert.Equal({"REQ-000000001 WIDGET 5.00 50.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00}", "DocumentNumber", "InvPartNumber", "RequisitionQty", "Amount"))
+            rows = Run(Of frmRptInvOpenReq, frmRptInvOpenReqSetup)(New frmRptInvOpenReq, choose(False),
+                Function(f) ReportSetupRun.Field(Of arOpenReqIssue)(f, "aReport1").DsInvIssue1.Tables("tblInvIssue"))
+            Assert.Equal({"ISS-000000001 WIDGET 5.00 4.00 40.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00}", "DocumentNumber", "InvPartNumber", "RequisitionQty", "IssueQty", "Amount"))
+        End Sub
+
     End Class
 
 End Namespace
