@@ -205,6 +205,26 @@ Namespace Reports
             Assert.Equal({"ISS-000000001 WIDGET 5.00 4.00 40.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00}", "DocumentNumber", "InvPartNumber", "RequisitionQty", "IssueQty", "Amount"))
         End Sub
 
+        <Fact>
+        Public Sub SerialNumbersAreTrackedInAndOut()
+            ' Widgets carry serial numbers: S1 and S2 came in on the purchase, S1 went out on the sale.
+            CreateStock(
+                "INSERT INTO tblInvSerialTypes (strInvSerialType, intType, bitMethod) VALUES ('SN', 1, 1)",
+                "UPDATE tblInv SET strInvSerialType = 'SN', bitInvSerialType = 1 WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblSerialNumberTracking (strPartNumber, strSerialNumber, strUserName, dteUpdatedDate, intType, strDocID, intLineNo, decQty, strLocation, intStatus, bitExpiryDate) VALUES " &
+                "('WIDGET', 'S1', 'Administrator', '2026-06-01', 2, 'PI-000000001', 1, 1, 'MAIN', 0, 0), ('WIDGET', 'S2', 'Administrator', '2026-06-01', 2, 'PI-000000001', 1, 1, 'MAIN', 0, 0), " &
+                "('WIDGET', 'S1', 'Administrator', '2026-06-10', 1, 'INV-000000001', 1, 1, 'MAIN', 1, 0)")
+            Dim rows = Run(Of frmRptSerialNumberTracking, frmRptSerialNumberTrackingSetup)(New frmRptSerialNumberTracking,
+                Sub(s)
+                    s.optSerial.Checked = True
+                    s.optFilterOptSN.Checked = True
+                    s.optAllItems.Checked = True
+                    s.optAllSN.Checked = True
+                    s.chkLocationAll.Checked = True
+                End Sub, Function(f) ReportSetupRun.Field(Of arSerialNumberTrackingSN)(f, "aReportSN").DsSerialNumberTracking1.Tables("tblSerialNumberTracking"))
+            Assert.Equal({"S1 PI-000000001 1.00", "S1 INV-000000001 -1.00", "S2 PI-000000001 1.00"}, Text(rows, "{0} {1} {2:0.00}", "strSerialNumber", "strDocID", "decQty"))
+        End Sub
+
     End Class
 
 End Namespace
