@@ -225,6 +225,28 @@ Namespace Reports
             Assert.Equal({"S1 PI-000000001 1.00", "S1 INV-000000001 -1.00", "S2 PI-000000001 1.00"}, Text(rows, "{0} {1} {2:0.00}", "strSerialNumber", "strDocID", "decQty"))
         End Sub
 
+        <Fact>
+        Public Sub BillOfMaterialsCostsWhatABuildNeeds()
+            ' A gadget is built from 2 widgets out of the main store (moving average 60.00 / 6 = 10.00);
+            ' 5 gadgets need 10 widgets (100.00).
+            CreateStock(
+                "UPDATE tblInv SET intBOMQty = 1 WHERE strPartNumber = 'GADGET'",
+                "UPDATE tblInvExt SET intReorderPoint = 0",
+                "INSERT INTO tblInvBOM (strPartNumber, strPartItemNumber, strLocName, intQtyToUse) VALUES ('GADGET', 'WIDGET', 'MAIN', 2)")
+            Dim frm As New frmRptBillOfMaterials
+            Dim rows = Run(Of frmRptBillOfMaterials, frmRptBillOfMaterialsSetup)(frm,
+                Sub(s)
+                    Dim r As Integer = s.flxItems.FindRow("GADGET", 1, 1, False)
+                    s.flxItems(r, 3) = 5
+                End Sub,
+                Function(f)
+                    Dim rpt = ReportSetupRun.Field(Of arBillOfMaterials)(f, "aReport")
+                    Assert.Equal({"WIDGET MAIN 10.00 100.00 6.00"}, Text(rpt.srBOMSummary.DsBillOfMaterialsSummary1.Tables("tblSummaryOfComponents").Rows.Cast(Of DataRow)().ToArray(), "{0} {1} {2:0.00} {3:0.00} {4:0.00}", "strPartNumber", "strWarehouse", "decQty", "decCost", "decOnHand"))
+                    Return rpt.DsBillOfMaterials1.Tables("tblBillOfMaterials")
+                End Function)
+            Assert.Equal({"GADGET WIDGET 2.00 10.00 10.00 100.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00} {5:0.00}", "strPartNumber", "strCompNumber", "UnitQty", "decReqQty", "decMovAveCost", "ReqQtyMAC"))
+        End Sub
+
     End Class
 
 End Namespace

@@ -23542,6 +23542,17 @@ BEGIN
 END
 GO
 
+-- The bill of materials report (001 frmRptBillOfMaterials): an item's moving average cost at a
+-- location, its stock value over the quantity on hand there (0 with none on hand).
+CREATE FUNCTION [dbo].[fn_MovingAverageCost] (@PartNumber nvarchar(100), @LocName nvarchar(255))
+RETURNS decimal(19,4)
+AS
+BEGIN
+    RETURN ISNULL((SELECT CASE WHEN ISNULL(x.[decOnHand], 0) = 0 THEN 0 ELSE x.[decValue] / x.[decOnHand] END
+        FROM [dbo].[tblInvExt] x WHERE x.[strPartNumber] = @PartNumber AND x.[strLocName] = @LocName), 0);
+END
+GO
+
 -- ===================== Bin quantity checks and repairs (001 frmInvCountNew, frmDataChecks) =====================
 -- The item locations kept in bins whose bin quantities do not add up to the quantity on hand.
 CREATE PROCEDURE [dbo].[CheckBinMismatched]
