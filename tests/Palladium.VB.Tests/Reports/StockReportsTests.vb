@@ -247,6 +247,26 @@ Namespace Reports
             Assert.Equal({"GADGET WIDGET 2.00 10.00 10.00 100.00"}, Text(rows, "{0} {1} {2:0.00} {3:0.00} {4:0.00} {5:0.00}", "strPartNumber", "strCompNumber", "UnitQty", "decReqQty", "decMovAveCost", "ReqQtyMAC"))
         End Sub
 
+        <Fact>
+        Public Sub SegmentSalesAddUpTheInvoicedLines()
+            ' Widgets are numbered by the item number convention (W-01-A-X); INV3 sold 2 at 23.00.
+            CreateStock("UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
+                "INSERT INTO tblInvNumConv (strInvNumConv, strSeg1Name, strSeg2Name, strSeg3Name, strSeg4Name) VALUES ('STD', 'Range', 'Size', 'Colour', 'Finish')",
+                "UPDATE tblInv SET bitItemNumConvUsed = 1, strItemSegment1 = 'W', strItemSegment2 = '01', strItemSegment3 = 'A', strItemSegment4 = 'X' WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (3, '2026-06-11', 2, 'INV-000000003', 'Blue Bay Traders', 3, 'Administrator')",
+                "INSERT INTO tblInvTrackingDT (lngInvTrackID, intLineNo, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, decRevenue) VALUES (3, 1, 'WIDGET', 'MAIN', -2, -20, 0, 2, 0, 20, 40)",
+                "INSERT INTO tblInvoiceDocDT (strInvDocID, intLineNo, strPartNumber, decQty, decPriceEaInc, decLineTotInc) VALUES ('INV-000000003', 1, 'WIDGET', 2, 23, 46)")
+            Dim rows = Run(Of frmRptInvSegSales, frmRptInvSegSalesSetup)(New frmRptInvSegSales,
+                Sub(s)
+                    s.optSummary.Checked = True
+                    s.optAll.Checked = True
+                    s.optAllItems.Checked = True
+                    s.dtpStart.Value = #6/1/2026#
+                    s.dtpFinish.Value = #6/30/2026#
+                End Sub, Function(f) ReportSetupRun.Field(Of arInvSegSalesSum)(f, "aReport").DsInvSegSales1.Tables("tblInvSegSalesSum"))
+            Assert.Equal({"WIDGET 2.00 23.00 46.00"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00}", "strPartNumber", "decQty", "decUnitPrice", "decLineTotal"))
+        End Sub
+
     End Class
 
 End Namespace
