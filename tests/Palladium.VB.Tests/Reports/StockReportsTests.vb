@@ -165,7 +165,7 @@ Namespace Reports
                 "INSERT INTO tblVendPayApproval (strUserName, dteJournalDate, strCurrency, strVendName, decTotal, bitIsForeign) VALUES ('Administrator', '2026-06-14', 'ZAR', 'Acme Supplies', 200, 0)",
                 "INSERT INTO tblVendPayApprovalDT (lngID, lngVendPayApprovalID, strInvDepNumber, strInvPDocID, dteJournalDate, decOrgAmount, decAmount, decDiscount, bitPaid) VALUES (0, 1, 'A-1001', 'PI-000000001', '2026-06-01', 230, 200, 5, 0)",
                 "INSERT INTO tblOrderDocP (strOrdPDocID, intDocType, bitCleared, strVendName, dteJournalDate, dteRequired, decTotal) VALUES ('PO-000000001', 2, 0, 'Acme Supplies', '2026-06-03', '2026-06-20', 115)",
-                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, decBuyQty) VALUES ('PO-000000001', 1, 'WIDGET', 10)",
+                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, decBuyQty, decBuyQtyRemain, decLineTotExc, decLineTaxAmt) VALUES ('PO-000000001', 1, 'WIDGET', 10, 4, 100, 15)",
                 "INSERT INTO tblPQApprovalsGroup (strGroupName, bitInactive, intApproverType, intNotificationOrder) VALUES ('Managers', 0, 0, 1)",
                 "INSERT INTO tblOrdersDocP_POApprovals (strOrdPDocID, intGroupId) VALUES ('PO-000000001', 1)",
                 "INSERT INTO tblPQApprovalsUserTracking (intApprovalStatus, strOrdPDocID, intGroupId, strUserName, rowUpdated) VALUES (0, 'PO-000000001', 1, 'Administrator', '2026-06-04')")
@@ -177,6 +177,13 @@ Namespace Reports
                 Sub(s) s.optAll.Checked = True,
                 Function(f) DirectCast(ReportSetupRun.Field(Of arPendingApprovalsPO)(f, "aReportDT").DataSource, DataSet).Tables("tblPendingApprovalsPurchaseO"))
             Assert.Equal({"Managers PO-000000001 115.00 Administrator Pending"}, Text(rows, "{0} {1} {2:0.00} {3} {4}", "Name", "DocNumber", "Total", "Approver", "ApprovalStatus"))
+            ' The same order, 4 of its 10 widgets still to come: 46.00 of it pending.
+            rows = Run(Of frmRptPendingPQ, frmRptPendingPQSetup)(New frmRptPendingPQ,
+                Sub(s)
+                    s.optSummary.Checked = True
+                    Pick(s.lvwNames, "Acme Supplies")
+                End Sub, Function(f) ReportSetupRun.Field(Of arPendingPQSummary)(f, "aReport").DsPendingPQSummary1.Tables("tblPendingPQ"))
+            Assert.Equal({"PO-000000001 115.00 46.00"}, Text(rows, "{0} {1:0.00} {2:0.00}", "DocNumber", "Total", "Remain"))
         End Sub
 
         <Fact>
