@@ -413,8 +413,10 @@ Public Module mEnums
         Adjustments = 1
         aectm_Adjustments = 1
         Manufacturing = 2
-        StockCount = 3
-        enumStockCount = 3
+        ' A stock count is tracked as an adjustment with the source "Stock Count" (the count
+        ' listing, frmRptInvCountStockSetup, finds it so).
+        StockCount = 1
+        enumStockCount = 1
         Purchases = 4
         PickTicket = 5
         Sale = 6

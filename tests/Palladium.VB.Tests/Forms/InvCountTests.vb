@@ -1,7 +1,8 @@
 ' 001's stock count (the Inventory panel's Stock Count item, frmInvCountNew) with its count sheets
 ' (frmRptInvCount with its setup) on the sample company (CreateDB + InstallCompany) on the SQL Server
 ' stand-in: 10 widgets on hand at 2.50 are listed on the sheet, 7 are counted, and the variance
-' of 3 (7.50) is posted through clInvEntry against the write-off account. The sheet's data set holds
+' of 3 (7.50) is posted through clInvEntry against the write-off account; the count's variance
+' listing (frmRptInvCountStock) shows it. The sheet's data set holds
 ' tblInv as the company's table, every column filled (the second UPDATE).
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
@@ -82,6 +83,22 @@ Namespace Forms
                                 Return True
                             End Function)
             Assert.Equal("IAJ-000000001", strDocNumber)
+
+            ' The recorded count's variance listing: counted, on hand before, variance.
+            Using main As New frmMain, listing As New frmRptInvCountStock
+                mSystemVariables.MainForm = main
+                Try
+                    Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptInvCountStockSetup)(listing,
+                        Sub(s)
+                            s.optSCVariances.Checked = True
+                            s.lvwStockCounts.Items.Cast(Of ListViewItem)().Single().Selected = True
+                        End Sub))
+                    Dim tbl As DataTable = ReportSetupRun.Field(Of arStockCount)(listing, "aReport").DsStockCount1.Tables("tblStockCount")
+                    Assert.Equal({"WID-1 7.00 10.00 -3.00"}, tbl.Rows.Cast(Of DataRow)().Select(Function(r) String.Format("{0} {1:0.00} {2:0.00} {3:0.00}", r(1), r(3), r(4), r(5))).ToArray())
+                Finally
+                    mSystemVariables.MainForm = Nothing
+                End Try
+            End Using
 
             Using cn As New SqlConnection(mSysVariables.PL_CurrentConnectionString)
                 cn.Open()
