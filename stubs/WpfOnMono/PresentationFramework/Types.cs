@@ -195,6 +195,7 @@ namespace System.Windows.Controls
 
     public class TextBox : global::System.Windows.Controls.Primitives.TextBoxBase
     {
+        public string Text { get; set; }
     }
 
     public class ToolBarTray : global::System.Windows.FrameworkElement
@@ -225,6 +226,10 @@ namespace System.Windows.Controls.Primitives
     }
 
     public class Selector : global::System.Windows.Controls.ItemsControl
+    {
+    }
+
+    public class StatusBarItem : global::System.Windows.Controls.ContentControl
     {
     }
 

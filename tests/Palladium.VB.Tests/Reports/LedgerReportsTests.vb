@@ -208,6 +208,69 @@ Namespace Reports
             End Using
         End Sub
 
+        ''' <summary>
+        ''' The journal entry's financial preview (winFinancialReportPreview: WPF, so its code is run as its
+        ''' LoadQuery runs it, with the window's segment filter made without its WPF constructor): a saved
+        ''' journal (RENT, not posted) is shown apart and on top of what is posted as at the date.
+        ''' </summary>
+        <Fact>
+        Public Sub FinancialPreviewAddsTheJournalToThePostedBalances()
+            CreatePostedSampleCompany("INSERT INTO tblJournalEntryDocREDT (strREName, intGLNumber, decDebits, decCredits) VALUES ('RENT', '6000', 400, 0), ('RENT', '1000', 0, 400)")
+            Dim filter As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(clFinancialReportPreview).Assembly.GetType("NorreLio.PalladiumEnterprise.ucRptSegmentFilter", True))
+            Activator.CreateInstance(GetType(clFinancialReportPreview), "TrialBalance", "", "RENT", #6/30/2026#, filter, False, False, 0L)
+            Dim table As DataTable = CType(filter.myDataSet, DataSet).Tables(0)
+            Assert.Equal({"1000|750.00|0.00|0.00|400.00|350.00|0.00", "2400|0.00|150.00|0.00|0.00|0.00|150.00", "4000|0.00|1000.00|0.00|0.00|0.00|1000.00", "6000|400.00|0.00|400.00|0.00|800.00|0.00"},
+                         Rows(table, "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "intGLNumber", "Debits", "Credits", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
+            Assert.Equal(Sum(table, "decSumDebit"), Sum(table, "decSumCredit"))
+            Activator.CreateInstance(GetType(clFinancialReportPreview), "Balancesheet", "", "RENT", #6/30/2026#, filter, False, False, 0L)
+            table = CType(filter.myDataSet, DataSet).Tables(0)
+            Assert.Equal({"2400|150.00|||150.00|0.00", "3100|600.00|||600.00|0.00", "1000|750.00|0.00|400.00|350.00|0.00"},
+                         Rows(table.Select("Balance <> 0 OR decJDebit <> 0 OR decJCredit <> 0").CopyToDataTable(), "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "Balance", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
+            Activator.CreateInstance(GetType(clFinancialReportPreview), "IncomeStatement", "", "RENT", #1/1/2026#, #6/30/2026#, filter, False, False, 0L)
+            table = CType(filter.myDataSet, DataSet).Tables(0)
+            ' Groups as arFinancialPreview titles them: 0 revenue, 2 other income, 1 cost of sales, 3 expenses.
+            Assert.Equal({"4000|0|1000.00|||1000.00", "4100|2|0.00|||0.00", "5000|1|0.00|||0.00", "6000|3|400.00|400.00|0.00|800.00"}, Rows(table, "{0}|{1}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "GroupSeq", "Balance", "decJDebit", "decJCredit", "decSumDebit"))
+        End Sub
+
+        <Fact>
+        Public Sub DocumentTransactionsListTheDocumentsOfThePeriod()
+            ' The sale and the rent as their documents keep them beside their journals (1 and 2).
+            CreatePostedSampleCompany(
+                "INSERT INTO tblInvoiceDoc (strInvDocID, dteSystemDate, dteJournalDate, strUserName, lngJourID, strCustName, decTotal, bitHistoryTrans) VALUES ('INV1', '2026-06-10', '2026-06-10', 'Admin', 1, 'Cash Customer', 1150, 0)",
+                "INSERT INTO tblVendPay (strSource, dteSystemDate, dteJournalDate, strUserName, lngJourID, strVendName, decAmount, bitReversed, bitReversal) VALUES ('PAY1', '2026-06-10', '2026-06-10', 'Admin', 2, 'Acme Supplies', 400, 0, 0)")
+            Using frm As New frmRptDocTrans
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptDocTransSetup)(frm,
+                    Sub(setup)
+                        setup.optDocDate.Checked = True
+                        setup.dtpStart.Value = #6/1/2026#
+                        setup.dtpFinish.Value = #6/30/2026#
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arDocTrans)(frm, "aReport").DsDocTrans1.tblDocTrans
+                Assert.Equal({"Invoices|INV1|1|Cash Customer - Cash Customer|1150.00", "Payments|PAY1|2|Acme Supplies - Acme Supplies|400.00"},
+                             Rows(table, "{0}|{1}|{2}|{3}|{4:0.00}", "Source", "Document", "Journal", "CustVend Name", "Total"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub BudgetAnalysisTakesWhatIsSpentAndCommittedFromTheBudget()
+            ' June's budget for the expense account, an open order and an open requisition charging it.
+            CreatePostedSampleCompany(
+                "INSERT INTO tblAcctBudgets (intGLNumber, decPeriod5, decPeriod6) VALUES ('6000', 500, 1000)",
+                "INSERT INTO tblOrderDocP (strOrdPDocID, intDocType, bitCleared, dteJournalDate) VALUES ('PO1', 1, 0, '2026-06-12'), ('RQ1', 2, 0, '2026-06-13')",
+                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, decLineTotExc) VALUES ('PO1', 1, '6000', 200), ('RQ1', 1, '6000', 50)")
+            Using frm As New frmRptBudgetAnalysis
+                Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptBudgetAnalysisSetup)(frm,
+                    Sub(setup)
+                        setup.dtpStart.Value = #6/1/2026#
+                        setup.dtpFinish.Value = #6/30/2026#
+                    End Sub))
+                Dim table As DataTable = ReportSetupRun.Field(Of arBudgetAnalysis)(frm, "aReport").DsBudgetAnalysis1.tblBudgetAnalysis
+                Assert.Equal({"6000|General Expenses|1000.00|400.00|200.00|400.00|50.00"},
+                             Rows(table, "{0}|{1}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "PartNumber", "Description", "Budget", "Spent", "Committed", "Available", "Required"))
+                Assert.Equal(LedgerBalance("6000"), CDec(table.Rows(0)("Spent")))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
