@@ -21,8 +21,8 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        ''' <summary>Opens the till on TILL1 as the panel's Sales item does, answering the open-drawer dialog and the split payments with decCash in cash; act runs on the open till.</summary>
-        Private Sub PlayTill(ByVal act As Action(Of frmPOSSales), ByVal decCash As Decimal)
+        ''' <summary>Opens the till on TILL1 as the panel's Sales item does, answering the open-drawer dialog and the split payments with the amount of each tender; act runs on the open till.</summary>
+        Private Sub PlayTill(ByVal act As Action(Of frmPOSSales), ByVal tenders As Dictionary(Of String, Decimal))
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -38,7 +38,9 @@ Namespace Forms
                                         dlg.DialogResult = DialogResult.OK
                                     ElseIf TypeOf dlg Is frmSplitPayments Then
                                         Dim frmSplit As frmSplitPayments = CType(dlg, frmSplitPayments)
-                                        frmSplit.pnlTenderTypes.Controls.OfType(Of ctrlTenderType)().Single(Function(t) t.MethodName = "Cash").MethodAmount = decCash
+                                        For Each oTender In tenders
+                                            frmSplit.pnlTenderTypes.Controls.OfType(Of ctrlTenderType)().Single(Function(t) t.MethodName = oTender.Key).MethodAmount = oTender.Value
+                                        Next
                                         frmSplit.OK_Button.PerformClick()
                                     Else
                                         Return False
@@ -49,15 +51,15 @@ Namespace Forms
             End Using
         End Sub
 
-        Private Function CreateCompanyWithTill() As String
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+        Private Function CreateCompanyWithTill(ByVal ParamArray extra() As String) As String
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, extra.Concat({
                 "INSERT INTO tblPOSDr (strDrawerName, intDept, intAccReceipt, decPettyCash) VALUES ('TILL1', 0, 1000, 100)",
                 "INSERT INTO tblPOSDrTenderTypes (strDrawerName, strTenderTypeName, bitUsed) VALUES ('TILL1', 'Cash', 1)",
                 "INSERT INTO tblPOSDrs (strDrawerName, intStatus, strAssignedUser, dteSessionDate, uidSessionID, decOpenVal, decCurrentVal) VALUES ('TILL1', 0, 'Administrator', '2026-06-15', NEWID(), 100, 100)",
                 "UPDATE tblPOSOpts SET strCustName = 'Cash Customer', bitAutoPrint = 0",
                 "UPDATE tblInv SET intGLRevenue = '4000', intGLAsset = '1200', intGLExpCOGS = '5000' WHERE strPartNumber = 'WIDGET'",
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 10, 0, 10, 0, 100, 0, 1)")
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 10, 0, 10, 0, 100, 0, 1)"}).ToArray())
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .Name = "Administrator", .IsAdmin = True, .POSDrawers = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -79,7 +81,7 @@ Namespace Forms
                          frm.cmdRecord.PerformClick()
                          strChange = frm.lblChange.Text
                          strNext = frm.tslDocNumber.Text
-                     End Sub, 50D)
+                     End Sub, New Dictionary(Of String, Decimal) From {{"Cash", 50D}})
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 Dim decTotal As Decimal = CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001' AND strCustName = 'Cash Customer'", cn).ExecuteScalar())
@@ -94,6 +96,35 @@ Namespace Forms
                 cmdDrawer.Parameters.AddWithValue("@SQTerminal", Environment.MachineName)
                 Assert.Equal(1, CInt(cmdDrawer.ExecuteScalar()))
                 Assert.Equal(100D + decTotal, CDec(New SqlCommand("SELECT decCurrentVal FROM tblPOSDrs WHERE strDrawerName = 'TILL1'", cn).ExecuteScalar()))
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' A widget paid 10 by card (its own clearing account, not cash) and 20 in cash: each tender keeps
+        ''' its part of the invoice, the change comes off the cash and only the cash goes into the drawer.
+        ''' </summary>
+        <Fact>
+        Public Sub SplitTenderSaleIsRecorded()
+            Dim strCompany As String = CreateCompanyWithTill(
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1010', 'Card Clearing', 1, 0, 2, 'ZAR')",
+                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder, bitSalesInvoice) VALUES ('Card', 'Card', '1010', 0, 0, 2, 1)",
+                "INSERT INTO tblPOSDrTenderTypes (strDrawerName, strTenderTypeName, bitUsed) VALUES ('TILL1', 'Card', 1)")
+            Dim strChange As String = Nothing
+            PlayTill(Sub(frm)
+                         frm.txtInput.Text = "WIDGET"
+                         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtInput, {New KeyPressEventArgs(ControlChars.Cr)})
+                         frm.cmdRecord.PerformClick()
+                         strChange = frm.lblChange.Text
+                     End Sub, New Dictionary(Of String, Decimal) From {{"Card", 10D}, {"Cash", 20D}})
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim decTotal As Decimal = CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001'", cn).ExecuteScalar())
+                Assert.Equal(30D - decTotal, CDec(strChange))
+                Assert.Equal(10D, CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDocSplitPmt WHERE strInvDocID = 'IN-000000001' AND strPaymentTypeName = 'Card'", cn).ExecuteScalar()))
+                Assert.Equal(decTotal - 10D, CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDocSplitPmt WHERE strInvDocID = 'IN-000000001' AND strPaymentTypeName = 'Cash'", cn).ExecuteScalar()))
+                Assert.Equal(10D, CDec(New SqlCommand("SELECT SUM(decDebits) FROM tblJournalEnt WHERE intGLNumber = '1010'", cn).ExecuteScalar()))
+                Assert.Equal(0D, CDec(New SqlCommand("SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Cash Customer'", cn).ExecuteScalar()))
+                Assert.Equal(100D + decTotal - 10D, CDec(New SqlCommand("SELECT decCurrentVal FROM tblPOSDrs WHERE strDrawerName = 'TILL1'", cn).ExecuteScalar()))
             End Using
         End Sub
 
