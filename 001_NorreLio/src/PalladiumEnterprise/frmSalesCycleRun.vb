@@ -82,6 +82,8 @@ Public Class frmSalesCycleRun
                             LVI.SubItems.Add("Print")
                         Case mEnums.PL_DelMethod.EmailBatch
                             LVI.SubItems.Add("Email")
+                        Case Else
+                            LVI.SubItems.Add("") ' keeps the amount and status in columns 4 and 5
                     End Select
                     LVI.SubItems.Add("") ' column 4 holds the invoice amount (populated later)
                     LVI.SubItems.Add("Ready") ' column 5 holds the status, later the document number
