@@ -18,7 +18,7 @@ Public Class CellEnabledConverter
     ''' </summary>
     Public Function Convert(ByVal values() As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IMultiValueConverter.Convert
 
-        For Each val In values
+        For Each val As Object In values
             ' Bindings that are not resolved yet pass UnsetValue. Returning Nothing here keeps the
             ' casts below from failing during layout.
             If val Is DependencyProperty.UnsetValue Then
@@ -27,7 +27,7 @@ Public Class CellEnabledConverter
         Next
 
         Dim col As ObservableCollection(Of Date) = TryCast(values(0), ObservableCollection(Of Date))
-        Dim calenderButton As Controls.Button = CType(values(1), Controls.Button)
+        Dim calenderButton As System.Windows.Controls.Button = CType(values(1), System.Windows.Controls.Button)
         Dim buttonDate As Date = DevExpress.Xpf.Editors.DateEditCalendarBase.GetDateTime(calenderButton)
         ' Contains uses Date equality, so a stored date with a time of day other than the button's
         ' never matches.
