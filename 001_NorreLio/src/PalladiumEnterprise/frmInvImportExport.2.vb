@@ -26,7 +26,7 @@ Partial Public Class frmInvImportExport
     ''' exception thrown inside the Try, so the Catch leaves an empty grid rather than a
     ''' half-checked sheet.
     ''' </summary>
-    Private Sub btnLoadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLoadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadFile.Click
         Try
             'Clear flexgrid
             With Me

@@ -319,7 +319,7 @@ Partial Public Class frmInvImportExport
         strStockUnit = 9
     End Enum
 
-    Private Sub flxImportExport_AfterDeleteRow(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub flxImportExport_AfterDeleteRow(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxImportExport.AfterDeleteRow
         '****************************************************************************************
         '*  Description: 
         '*      AfterDeleteRow

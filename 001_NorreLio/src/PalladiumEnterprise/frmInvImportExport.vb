@@ -28,15 +28,15 @@ Partial Public Class frmInvImportExport
     Friend WithEvents btnGetItemKenya As System.Windows.Forms.ToolStripButton
 
     Private dal As Global.Palladium.DAL.DAL
-    Private Sub btnHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHome.Click
         clCommon.BackToHome(Me)
     End Sub
 
-    Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
     End Sub
 
-    Private Sub frmInvImportExport_Load(sender As Object, e As EventArgs)
+    Private Sub frmInvImportExport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
 
         tslCoName.Text = Settings.mSysVariables.PL_CurrentCompanyName
@@ -82,7 +82,7 @@ Partial Public Class frmInvImportExport
         btnGetImportedItemKenya.Visible = False
         btnGetItemKenya.Visible = False
     End Sub
-    Private Sub cboFilter_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboFilter_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFilter.SelectedIndexChanged
         With flxImportExport
             ' Reset the grid to a single fixed column and header row so columns from the previous
             ' item type are not left behind.

@@ -231,6 +231,51 @@ Namespace Forms
             Assert.Equal("Buyers 5000", strGroups)
         End Sub
 
+        <Fact>
+        Public Sub InventoryItemLoadsAnItemsSheetAndMendsItsBuyToStockFactor()
+            AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            ' An items sheet in the Standard Inventory layout (the headers the tax-authority buttons write), its factor below zero.
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h27items" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Dim astrHeaders As String() = {"strPartNumber", "strBarCode", "strBarCode2", "strDesc", "strCategory", "strSubCategory", "strSubCategoryGroup", "strBuyUnit", "strStockUnit", "decBuyToStock",
+                "strSellUnit", "decSellFromStock", "strAddInfo", "strField1", "strField2", "strField3", "strField4", "strField5", "strField6", "decRepairCharge", "bitInvSerialType", "strInvSerialType",
+                "decDefSaleQty", "strExtendedDesc", "bitInactive", "bitWebstoreItem", "strDimProCode", "strRSTTerminalSync", "bitUseLPPOnPO", "decCostOnPO", "decStandardCost", "strBOMNotes",
+                "decW", "decH", "decD", "decCube", "decMass", "decVolumetricWeight", "strUnitOfMeasure", "decFactor", "bitInclInvForecast", "bitDimProSales", "bitDimProPurchases", "strInvWCCode",
+                "decSafetyFactorPer", "decOrderLeadTime", "decDaysSalesinStock", "decEconomicOrderQty", "decMinimumOrderQuantity", "strPOSDesc", "strHSCode", "strHSDesc", "strURACode",
+                "strKenyaItemCode", "strKenyaItemClassificationName"}
+            Using sheet As New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "Sheet1"}
+                sheet.Cols.Fixed = 0
+                sheet.Cols.Count = astrHeaders.Length
+                sheet.Rows.Count = 2
+                For c As Integer = 0 To astrHeaders.Length - 1
+                    sheet(0, c) = astrHeaders(c)
+                Next
+                sheet(1, 0) = "KETTLE"
+                sheet(1, 3) = "Kettle"
+                sheet(1, 9) = -4D
+                sheet(1, 11) = 2D
+                sheet.SaveExcel(strFile, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
+            End Using
+            Try
+                RunItem("Inventory", Function(dlg) False)
+                Using frm As frmInvImportExport = Application.OpenForms.OfType(Of frmInvImportExport)().Single()
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(),
+                                    Function(dlg)
+                                        If dlg.GetType().Name = "MessageBoxForm" Then Return False
+                                        ' Mono's open-file dialog: the file's name typed, then Open.
+                                        dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
+                                        dlg.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                        Return True
+                                    End Function)
+                    Dim grid = frm.flxImportExport
+                    Assert.Equal(2, grid.Rows.Count) ' the header and the item
+                    Assert.Equal("KETTLE|Kettle|1|2", String.Join("|", grid(1, 1), grid(1, 4), grid(1, 10), grid(1, 12))) ' a factor below zero is read as one
+                End Using
+            Finally
+                IO.File.Delete(strFile)
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
