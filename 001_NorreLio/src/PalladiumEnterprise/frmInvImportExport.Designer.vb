@@ -26,7 +26,11 @@ Partial Class frmInvImportExport
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmInvImportExport))
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.btnHome = New System.Windows.Forms.ToolStripButton()
+        Me.btnGetData = New System.Windows.Forms.ToolStripButton()
+        Me.btnExport = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.btnLoadFile = New System.Windows.Forms.ToolStripButton()
+        Me.btnImport = New System.Windows.Forms.ToolStripButton()
         Me.btnGetImportedItemKenya = New System.Windows.Forms.ToolStripButton()
         Me.btnGetItemKenya = New System.Windows.Forms.ToolStripButton()
         Me.ToolStrip2 = New System.Windows.Forms.ToolStrip()
@@ -59,7 +63,7 @@ Partial Class frmInvImportExport
         '
         Me.ToolStrip1.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(235, Byte), Integer))
         Me.ToolStrip1.Font = New System.Drawing.Font("Segoe UI", 9.0!)
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnHome, Me.btnLoadFile, Me.btnGetImportedItemKenya, Me.btnGetItemKenya})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnHome, Me.btnGetData, Me.btnExport, Me.ToolStripSeparator1, Me.btnLoadFile, Me.btnImport, Me.btnGetImportedItemKenya, Me.btnGetItemKenya})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(784, 25)
@@ -76,6 +80,27 @@ Partial Class frmInvImportExport
         Me.btnHome.Size = New System.Drawing.Size(23, 22)
         Me.btnHome.Text = "Bring Home Window to Front"
         '
+        'btnGetData
+        '
+        Me.btnGetData.Image = Global.My.Resources.Resources.Transfer_Out
+        Me.btnGetData.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnGetData.Name = "btnGetData"
+        Me.btnGetData.Size = New System.Drawing.Size(72, 22)
+        Me.btnGetData.Text = "Get Data"
+        '
+        'btnExport
+        '
+        Me.btnExport.Image = Global.My.Resources.Resources.Export
+        Me.btnExport.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnExport.Name = "btnExport"
+        Me.btnExport.Size = New System.Drawing.Size(60, 22)
+        Me.btnExport.Text = "Export"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 25)
+        '
         'btnLoadFile
         '
         Me.btnLoadFile.Image = Global.My.Resources.Resources.Transfer_In
@@ -83,6 +108,14 @@ Partial Class frmInvImportExport
         Me.btnLoadFile.Name = "btnLoadFile"
         Me.btnLoadFile.Size = New System.Drawing.Size(74, 22)
         Me.btnLoadFile.Text = "Load File"
+        '
+        'btnImport
+        '
+        Me.btnImport.Image = Global.My.Resources.Resources.Import
+        Me.btnImport.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnImport.Name = "btnImport"
+        Me.btnImport.Size = New System.Drawing.Size(63, 22)
+        Me.btnImport.Text = "Import"
         '
         'btnGetImportedItemKenya
         '
@@ -182,7 +215,7 @@ Partial Class frmInvImportExport
         'cboStatus
         '
         Me.cboStatus.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboStatus.Items.AddRange(New Object() {"All", "Inactive"})
+        Me.cboStatus.Items.AddRange(New Object() {"All", "Active", "Inactive"})
         Me.cboStatus.Name = "cboStatus"
         Me.cboStatus.Size = New System.Drawing.Size(80, 25)
         '
@@ -274,6 +307,10 @@ Partial Class frmInvImportExport
     End Sub
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents btnHome As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnGetData As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnLoadFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnImport As System.Windows.Forms.ToolStripButton
 End Class
 End Namespace

@@ -232,48 +232,54 @@ Namespace Forms
         End Sub
 
         <Fact>
-        Public Sub InventoryItemLoadsAnItemsSheetAndMendsItsBuyToStockFactor()
-            AccountsTests.CreateSampleCompany(server)
+        Public Sub InventoryItemExportsTheItemsAndImportsTheEditedSheetIntoTblInv()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, decBuyToStock, bitInactive) SELECT 'KETTLE', 'Kettle', 1, MIN(strCategory), 1, 0 FROM tblInvCat")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
-            ' An items sheet in the Standard Inventory layout (the headers the tax-authority buttons write), its factor below zero.
             Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h27items" & Guid.NewGuid().ToString("N") & ".xlsx")
-            Dim astrHeaders As String() = {"strPartNumber", "strBarCode", "strBarCode2", "strDesc", "strCategory", "strSubCategory", "strSubCategoryGroup", "strBuyUnit", "strStockUnit", "decBuyToStock",
-                "strSellUnit", "decSellFromStock", "strAddInfo", "strField1", "strField2", "strField3", "strField4", "strField5", "strField6", "decRepairCharge", "bitInvSerialType", "strInvSerialType",
-                "decDefSaleQty", "strExtendedDesc", "bitInactive", "bitWebstoreItem", "strDimProCode", "strRSTTerminalSync", "bitUseLPPOnPO", "decCostOnPO", "decStandardCost", "strBOMNotes",
-                "decW", "decH", "decD", "decCube", "decMass", "decVolumetricWeight", "strUnitOfMeasure", "decFactor", "bitInclInvForecast", "bitDimProSales", "bitDimProPurchases", "strInvWCCode",
-                "decSafetyFactorPer", "decOrderLeadTime", "decDaysSalesinStock", "decEconomicOrderQty", "decMinimumOrderQuantity", "strPOSDesc", "strHSCode", "strHSDesc", "strURACode",
-                "strKenyaItemCode", "strKenyaItemClassificationName"}
-            Using sheet As New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "Sheet1"}
-                sheet.Cols.Fixed = 0
-                sheet.Cols.Count = astrHeaders.Length
-                sheet.Rows.Count = 2
-                For c As Integer = 0 To astrHeaders.Length - 1
-                    sheet(0, c) = astrHeaders(c)
-                Next
-                sheet(1, 0) = "KETTLE"
-                sheet(1, 3) = "Kettle"
-                sheet(1, 9) = -4D
-                sheet(1, 11) = 2D
-                sheet.SaveExcel(strFile, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
-            End Using
+            ' Mono's file dialogs: the file's name typed, then Open or Save; the import's question answered Yes.
+            Dim answer As Func(Of Form, Boolean) =
+                Function(dlg)
+                    If dlg.GetType().Name = "MessageBoxForm" Then
+                        dlg.DialogResult = DialogResult.Yes
+                        Return True
+                    End If
+                    dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
+                    dlg.Controls.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                    Return True
+                End Function
             Try
                 RunItem("Inventory", Function(dlg) False)
                 Using frm As frmInvImportExport = Application.OpenForms.OfType(Of frmInvImportExport)().Single()
-                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(),
-                                    Function(dlg)
-                                        If dlg.GetType().Name = "MessageBoxForm" Then Return False
-                                        ' Mono's open-file dialog: the file's name typed, then Open.
-                                        dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
-                                        dlg.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                        Return True
-                                    End Function)
                     Dim grid = frm.flxImportExport
-                    Assert.Equal(2, grid.Rows.Count) ' the header and the item
-                    Assert.Equal("KETTLE|Kettle|1|2", String.Join("|", grid(1, 1), grid(1, 4), grid(1, 10), grid(1, 12))) ' a factor below zero is read as one
+                    frm.btnGetData.PerformClick()
+                    Dim r As Integer = Enumerable.Range(1, grid.Rows.Count - 1).Single(Function(i) CStr(grid(i, 1)) = "KETTLE")
+                    ' The sheet as the user edits it: a new description, a factor below zero and a new item.
+                    grid(r, 4) = "Kettle 2L"
+                    grid(r, 10) = -4D
+                    Dim newRow = grid.Rows.Add()
+                    newRow(1) = "TOASTER"
+                    newRow(4) = "Toaster"
+                    DialogPlay.Play(Sub() frm.btnExport.PerformClick(), answer)
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(), answer)
+                    r = Enumerable.Range(1, grid.Rows.Count - 1).Single(Function(i) CStr(grid(i, 1)) = "KETTLE")
+                    Assert.Equal(1D, CDec(grid(r, 10))) ' a factor below zero is read as one
+                    DialogPlay.Play(Sub() frm.btnImport.PerformClick(), answer)
                 End Using
             Finally
                 IO.File.Delete(strFile)
             End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strPartNumber + '|' + strDesc + '|' + CAST(intType AS varchar) + '|' + CAST(CAST(ISNULL(decBuyToStock, 0) AS int) AS varchar) FROM tblInv WHERE strPartNumber IN ('KETTLE', 'TOASTER') ORDER BY strPartNumber", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Dim lstItems As New List(Of String)
+                    While dr.Read()
+                        lstItems.Add(CStr(dr(0)))
+                    End While
+                    Assert.Equal({"KETTLE|Kettle 2L|1|1", "TOASTER|Toaster|1|1"}, lstItems) ' a blank factor is read as one too
+                End Using
+            End Using
         End Sub
 
     End Class
