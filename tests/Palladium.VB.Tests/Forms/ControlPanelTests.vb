@@ -257,6 +257,7 @@ Namespace Forms
                     ' The sheet as the user edits it: a new description, a factor below zero and a new item.
                     grid(r, 4) = "Kettle 2L"
                     grid(r, 10) = -4D
+                    grid(r, 53) = "URA-7" ' strURACode
                     Dim newRow = grid.Rows.Add()
                     newRow(1) = "TOASTER"
                     newRow(4) = "Toaster"
@@ -270,14 +271,14 @@ Namespace Forms
                 IO.File.Delete(strFile)
             End Try
 
-            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strPartNumber + '|' + strDesc + '|' + CAST(intType AS varchar) + '|' + CAST(CAST(ISNULL(decBuyToStock, 0) AS int) AS varchar) FROM tblInv WHERE strPartNumber IN ('KETTLE', 'TOASTER') ORDER BY strPartNumber", cn)
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strPartNumber + '|' + strDesc + '|' + CAST(intType AS varchar) + '|' + CAST(CAST(ISNULL(decBuyToStock, 0) AS int) AS varchar) + '|' + ISNULL(strURACode, '') FROM tblInv WHERE strPartNumber IN ('KETTLE', 'TOASTER') ORDER BY strPartNumber", cn)
                 cn.Open()
                 Using dr As SqlDataReader = cmd.ExecuteReader()
                     Dim lstItems As New List(Of String)
                     While dr.Read()
                         lstItems.Add(CStr(dr(0)))
                     End While
-                    Assert.Equal({"KETTLE|Kettle 2L|1|1", "TOASTER|Toaster|1|1"}, lstItems) ' a blank factor is read as one too
+                    Assert.Equal({"KETTLE|Kettle 2L|1|1|URA-7", "TOASTER|Toaster|1|1|"}, lstItems) ' a blank factor is read as one too
                 End Using
             End Using
         End Sub
