@@ -20,7 +20,7 @@ Partial Public Class frmInvImportExport
 
     ''' <summary>tblInv.intType of the type chosen in cboFilter (FilterEnum: items, services, buyouts).</summary>
     Private Function SelectedItemType() As Integer
-        Return {CInt(PL_InvItemType.Items), 4, 11}(cboFilter.SelectedIndex)
+        Return {CInt(PL_InvItemType.Items), CInt(PL_InvItemType.Service), CInt(PL_InvItemType.Buyout)}(cboFilter.SelectedIndex)
     End Function
 
     Private Sub btnGetData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetData.Click
