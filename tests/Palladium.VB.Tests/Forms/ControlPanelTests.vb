@@ -231,6 +231,58 @@ Namespace Forms
             Assert.Equal("Buyers 5000", strGroups)
         End Sub
 
+        <Fact>
+        Public Sub InventoryItemExportsTheItemsAndImportsTheEditedSheetIntoTblInv()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, decBuyToStock, bitInactive) SELECT 'KETTLE', 'Kettle', 1, MIN(strCategory), 1, 0 FROM tblInvCat")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h27items" & Guid.NewGuid().ToString("N") & ".xlsx")
+            ' Mono's file dialogs: the file's name typed, then Open or Save; the import's question answered Yes.
+            Dim answer As Func(Of Form, Boolean) =
+                Function(dlg)
+                    If dlg.GetType().Name = "MessageBoxForm" Then
+                        dlg.DialogResult = DialogResult.Yes
+                        Return True
+                    End If
+                    dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
+                    dlg.Controls.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                    Return True
+                End Function
+            Try
+                RunItem("Inventory", Function(dlg) False)
+                Using frm As frmInvImportExport = Application.OpenForms.OfType(Of frmInvImportExport)().Single()
+                    Dim grid = frm.flxImportExport
+                    frm.btnGetData.PerformClick()
+                    Dim r As Integer = Enumerable.Range(1, grid.Rows.Count - 1).Single(Function(i) CStr(grid(i, 1)) = "KETTLE")
+                    ' The sheet as the user edits it: a new description, a factor below zero and a new item.
+                    grid(r, 4) = "Kettle 2L"
+                    grid(r, 10) = -4D
+                    grid(r, 53) = "URA-7" ' strURACode
+                    Dim newRow = grid.Rows.Add()
+                    newRow(1) = "TOASTER"
+                    newRow(4) = "Toaster"
+                    DialogPlay.Play(Sub() frm.btnExport.PerformClick(), answer)
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(), answer)
+                    r = Enumerable.Range(1, grid.Rows.Count - 1).Single(Function(i) CStr(grid(i, 1)) = "KETTLE")
+                    Assert.Equal(1D, CDec(grid(r, 10))) ' a factor below zero is read as one
+                    DialogPlay.Play(Sub() frm.btnImport.PerformClick(), answer)
+                End Using
+            Finally
+                IO.File.Delete(strFile)
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strPartNumber + '|' + strDesc + '|' + CAST(intType AS varchar) + '|' + CAST(CAST(ISNULL(decBuyToStock, 0) AS int) AS varchar) + '|' + ISNULL(strURACode, '') FROM tblInv WHERE strPartNumber IN ('KETTLE', 'TOASTER') ORDER BY strPartNumber", cn)
+                cn.Open()
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    Dim lstItems As New List(Of String)
+                    While dr.Read()
+                        lstItems.Add(CStr(dr(0)))
+                    End While
+                    Assert.Equal({"KETTLE|Kettle 2L|1|1|URA-7", "TOASTER|Toaster|1|1|"}, lstItems) ' a blank factor is read as one too
+                End Using
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
