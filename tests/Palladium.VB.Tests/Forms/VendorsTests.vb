@@ -100,6 +100,92 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub VendorCardsSyncBringsTheSupplierCompanysItemsAndPrices()
+            ' The supplier is another company on the server: its widget and a sprocket the buyer lacks
+            ' in its store, the widget at the price of its current regular price list.
+            Dim strSupplier As String = server.CreateSampleCompany()
+            Using cn As New SqlConnection(strSupplier), cmd As New SqlCommand("INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, strBuyUnit, strStockUnit, strSellUnit, decBuyToStock, bitInactive) VALUES ('SPROCKET', 'Sprocket', 1, 'GEN', 'Each', 'Each', 'Each', 1, 0);" &
+                "UPDATE tblInv SET strBarCode = '', bitInvSerialType = 0;" &
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAvail) VALUES ('WIDGET', 'Store', 'STOCK', 40, 35);" &
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAvail) VALUES ('SPROCKET', 'Store', 'STOCK', 5, 5);" &
+                "INSERT INTO tblPriceListsByDate (uidPriceBasedID, strPricelist, dteStartDate, dteFinishDate) VALUES ('6F1C2B4E-0D7A-4C55-9E1B-3A2D5C7E9F10', 'REGULAR', '2026-01-01', '2026-12-31');" &
+                "INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('6F1C2B4E-0D7A-4C55-9E1B-3A2D5C7E9F10', 'WIDGET', 'REGULAR', 22)", cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim login As New SqlConnectionStringBuilder(strSupplier)
+            ' The buyer buys from Acme Supplies only, in its one location.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "DELETE FROM tblVendors WHERE strVendName = 'City Power'",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('Main', 0, 'Main', 1)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet) VALUES ('WIDGET', 'Main', 'STOCK')")
+            mSysVariables.dteSessionDate = #6/15/2026#
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .APECOMSettings = True}
+            Dim strResult As String = Nothing
+            Dim blnSetUp As Boolean = False, blnSynced As Boolean = False
+            Using main As New frmMain, frm As New frmVendors
+                mSystemVariables.MainForm = main
+                frm.Show()
+                frm.lvwVendors.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Acme Supplies").Selected = True
+                ' First the supplier's company is set up on the card and saved.
+                DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
+                    Function(dlg)
+                        Dim card As frmVendor = TryCast(dlg, frmVendor)
+                        If card Is Nothing OrElse blnSetUp Then Return card IsNot Nothing
+                        blnSetUp = True
+                        card.TabControl1.SelectedTab = card.tpgECommerce
+                        card.chkDisableECommerce.Checked = False
+                        card.cboERPSystem.SelectedIndex = 3
+                        card.txtURLAddress.Text = login.DataSource
+                        card.txtERPAccountNo.Text = login.UserID
+                        card.txtERPPassword.Text = login.Password
+                        card.txtCustomerName.Text = "Buyer"
+                        card.txtCustomerPassword.Text = "Key"
+                        card.btnConnect.PerformClick()
+                        card.cboCompany.SelectedItem = login.InitialCatalog.Substring(5)
+                        card.chkSyncItems.Checked = True
+                        card.chkSyncItemPrices.Checked = True
+                        card.cmdOk.PerformClick()
+                        Return True
+                    End Function)
+                ' Then the card, opened again, syncs the items and their prices.
+                DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
+                    Function(dlg)
+                        Dim card As frmVendor = TryCast(dlg, frmVendor)
+                        If card Is Nothing OrElse blnSynced Then Return card IsNot Nothing
+                        ' The sync runs from the card's own messages, so that a message it shows can be answered.
+                        blnSynced = True
+                        card.TabControl1.SelectedTab = card.tpgECommerce
+                        card.tcECom.SelectedTab = card.tpSynchronize
+                        card.chkItemMasterFile.Checked = True
+                        card.chkItemPricing.Checked = True
+                        card.BeginInvoke(New MethodInvoker(
+                            Sub()
+                                card.cmdEComSync.PerformClick()
+                                strResult = card.lblItemMasterFileCompleted.Text
+                                card.DialogResult = DialogResult.Cancel
+                            End Sub))
+                        Return True
+                    End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Assert.Equal("Completed Successfully:  Updated (1)  Added (1)", strResult)
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT v.strPartNumber + '|' + CAST(CAST(v.decPrice AS int) AS varchar) + '|' + CAST(CAST(v.decOnHand AS int) AS varchar) + '|' + i.strDesc FROM tblInvVend v INNER JOIN tblInv i ON i.strPartNumber = v.strPartNumber WHERE v.strVendName = 'Acme Supplies' ORDER BY v.strPartNumber", cn)
+                cn.Open()
+                Dim lstLinks As New List(Of String)
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    While dr.Read()
+                        lstLinks.Add(CStr(dr(0)))
+                    End While
+                End Using
+                Assert.Equal({"GADGET|25|0|Gadget", "SPROCKET|0|0|Sprocket", "WIDGET|22|40|Widget"}, lstLinks)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
