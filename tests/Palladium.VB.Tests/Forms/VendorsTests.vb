@@ -1,6 +1,8 @@
 ' 001's vendor list (frmVendors, the AP panel's Vendors item) and its card (frmVendor), against the
 ' sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
+Imports System.Diagnostics
+Imports System.IO
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
@@ -101,7 +103,7 @@ Namespace Forms
         End Sub
 
         <Fact>
-        Public Sub VendorCardsSyncBringsTheSupplierCompanysItemsAndPrices()
+        Public Sub VendorCardsSyncBringsTheSuppliersItemsPricesBOMCustomersAndOrders()
             ' The supplier is another company on the server: its widget and a sprocket the buyer lacks
             ' in its store, the widget at the price of its current regular price list.
             Dim strSupplier As String = server.CreateSampleCompany()
@@ -118,7 +120,25 @@ Namespace Forms
             ' The buyer buys from Acme Supplies only, in its one location.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "DELETE FROM tblVendors WHERE strVendName = 'City Power'",
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('Main', 0, 'Main', 1)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet) VALUES ('WIDGET', 'Main', 'STOCK')")
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet) VALUES ('WIDGET', 'Main', 'STOCK')",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet) VALUES ('GADGET', 'Main', 'STOCK')")
+            ' The supplier's web service (its stand-in) holds the gadget's bill of material, a customer
+            ' linked to the buyer and a shipment to it.
+            Dim strData As String = Path.Combine(Path.GetTempPath(), "ecom-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(strData)
+            File.WriteAllText(Path.Combine(strData, "AM_Get_BOM.xml"), "<boms><bom><citemno>GADGET</citemno><ccompitem>WIDGET</ccompitem><nqty>2</nqty></bom></boms>")
+            File.WriteAllText(Path.Combine(strData, "AM_Get_Customer.xml"), "<customers><arcust><caddrno>HARBOUR</caddrno><ccompany>Harbour Hardware</ccompany><caddr1>3 Quay Road</caddr1><ccity>Durban</ccity><ccountry>South Africa</ccountry></arcust></customers>")
+            File.WriteAllText(Path.Combine(strData, "AM_GET_SHIPMENTS.xml"), "<shipments><orderdocp><row><strordpdocid>SH-1</strordpdocid><dtesystemdate>2026-06-10</dtesystemdate><dtejournaldate>2026-06-10</dtejournaldate><decsubtotal>100</decsubtotal><decvat>15</decvat><dectotal>115</dectotal><strcurrency>ZAR</strcurrency></row></orderdocp>" &
+                "<orderdocpdt><row><strordpdocid>SH-1</strordpdocid><intlineno>1</intlineno><strpartnumber>WIDGET</strpartnumber><strlocation>Main</strlocation><strpartdesc>Widget</strpartdesc><decbuyqty>5</decbuyqty><decbuyqtyremain>5</decbuyqtyremain><decstockqty>5</decstockqty><decstockqtyremain>5</decstockqtyremain><inttype>1</inttype><decpriceeaexc>20</decpriceeaexc><declinetotexc>100</declinetotexc></row></orderdocpdt></shipments>")
+            Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            listener.Start()
+            Dim intPort As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+            listener.Stop()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until Directory.Exists(Path.Combine(dir.FullName, "stubs", "EComService", "bin"))
+                dir = dir.Parent
+            Loop
+            Dim strService As String = Directory.GetFiles(Path.Combine(dir.FullName, "stubs", "EComService", "bin"), "EComService.dll", SearchOption.AllDirectories).First()
             mSysVariables.dteSessionDate = #6/15/2026#
             mSysVariables.dteLYStarted = #1/1/2025#
             mSysVariables.dteCurrentYearEnds = #12/31/2026#
@@ -126,54 +146,75 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .APECOMSettings = True}
             Dim strResult As String = Nothing
             Dim blnSetUp As Boolean = False, blnSynced As Boolean = False
-            Using main As New frmMain, frm As New frmVendors
-                mSystemVariables.MainForm = main
-                frm.Show()
-                frm.lvwVendors.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Acme Supplies").Selected = True
-                ' First the supplier's company is set up on the card and saved.
-                DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
-                    Function(dlg)
-                        Dim card As frmVendor = TryCast(dlg, frmVendor)
-                        If card Is Nothing OrElse blnSetUp Then Return card IsNot Nothing
-                        blnSetUp = True
-                        card.TabControl1.SelectedTab = card.tpgECommerce
-                        card.chkDisableECommerce.Checked = False
-                        card.cboERPSystem.SelectedIndex = 3
-                        card.txtURLAddress.Text = login.DataSource
-                        card.txtERPAccountNo.Text = login.UserID
-                        card.txtERPPassword.Text = login.Password
-                        card.txtCustomerName.Text = "Buyer"
-                        card.txtCustomerPassword.Text = "Key"
-                        card.btnConnect.PerformClick()
-                        card.cboCompany.SelectedItem = login.InitialCatalog.Substring(5)
-                        card.chkSyncItems.Checked = True
-                        card.chkSyncItemPrices.Checked = True
-                        card.cmdOk.PerformClick()
-                        Return True
-                    End Function)
-                ' Then the card, opened again, syncs the items and their prices.
-                DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
-                    Function(dlg)
-                        Dim card As frmVendor = TryCast(dlg, frmVendor)
-                        If card Is Nothing OrElse blnSynced Then Return card IsNot Nothing
-                        ' The sync runs from the card's own messages, so that a message it shows can be answered.
-                        blnSynced = True
-                        card.TabControl1.SelectedTab = card.tpgECommerce
-                        card.tcECom.SelectedTab = card.tpSynchronize
-                        card.chkItemMasterFile.Checked = True
-                        card.chkItemPricing.Checked = True
-                        card.BeginInvoke(New MethodInvoker(
-                            Sub()
-                                card.cmdEComSync.PerformClick()
-                                strResult = card.lblItemMasterFileCompleted.Text
-                                card.DialogResult = DialogResult.Cancel
-                            End Sub))
-                        Return True
-                    End Function)
-                mSystemVariables.MainForm = Nothing
+            Using main As New frmMain, frm As New frmVendors, service As Process = Process.Start(New ProcessStartInfo("dotnet", """" & strService & """ --port " & intPort & " --data """ & strData & """") With {.UseShellExecute = False})
+                Try
+                    mSystemVariables.MainForm = main
+                    frm.Show()
+                    frm.lvwVendors.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Acme Supplies").Selected = True
+                    ' First the supplier's company is set up on the card and saved.
+                    DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
+                        Function(dlg)
+                            Dim card As frmVendor = TryCast(dlg, frmVendor)
+                            If card Is Nothing OrElse blnSetUp Then Return card IsNot Nothing
+                            blnSetUp = True
+                            card.TabControl1.SelectedTab = card.tpgECommerce
+                            card.chkDisableECommerce.Checked = False
+                            card.cboERPSystem.SelectedIndex = 3
+                            card.txtURLAddress.Text = login.DataSource
+                            card.txtERPAccountNo.Text = login.UserID
+                            card.txtERPPassword.Text = login.Password
+                            card.txtCustomerName.Text = "Buyer"
+                            card.txtCustomerPassword.Text = "Key"
+                            card.btnConnect.PerformClick()
+                            card.cboCompany.SelectedItem = login.InitialCatalog.Substring(5)
+                            card.chkSyncItems.Checked = True
+                            card.chkSyncItemPrices.Checked = True
+                            card.cmdOk.PerformClick()
+                            Return True
+                        End Function)
+                    ' Then the card, opened again, syncs the items and their prices.
+                    DialogPlay.Play(Sub() frm.btnEdit.PerformClick(),
+                        Function(dlg)
+                            Dim card As frmVendor = TryCast(dlg, frmVendor)
+                            If card Is Nothing OrElse blnSynced Then Return card IsNot Nothing
+                            ' The sync runs from the card's own messages, so that a message it shows can be answered.
+                            blnSynced = True
+                            card.TabControl1.SelectedTab = card.tpgECommerce
+                            card.tcECom.SelectedTab = card.tpSynchronize
+                            card.chkItemMasterFile.Checked = True
+                            card.chkItemPricing.Checked = True
+                            card.BeginInvoke(New MethodInvoker(
+                                Sub()
+                                    card.cmdEComSync.PerformClick()
+                                    strResult = card.lblItemMasterFileCompleted.Text
+                                    ' Bills of material, linked customers and orders come only from the supplier's
+                                    ' web service (a supplier company locks them): the card is pointed at it.
+                                    card.tcECom.SelectedTab = card.tpSettings
+                                    card.cboERPSystem.SelectedIndex = 0
+                                    card.txtURLAddress.Text = "127.0.0.1:" & intPort
+                                    card.chkSyncItemBOM.Checked = True
+                                    card.chkSyncCust.Checked = True
+                                    card.chkSyncPO.Checked = True
+                                    card.tcECom.SelectedTab = card.tpSynchronize
+                                    card.chkItemPricing.Checked = False
+                                    card.chkItemBOM.Checked = True
+                                    card.chkLinkedCustomers.Checked = True
+                                    card.chkPurchaseOrders.Checked = True
+                                    card.cmdEComSync.PerformClick()
+                                    strResult &= "|" & card.lblItemBOMCompleted.Text & "|" & card.lblLnkCustCompleted.Text & "|" & card.lblPOCompleted.Text
+                                    card.DialogResult = DialogResult.Cancel
+                                End Sub))
+                            Return True
+                        End Function)
+                    mSystemVariables.MainForm = Nothing
+                Finally
+                    service.Kill()
+                    service.WaitForExit()
+                End Try
             End Using
+            Directory.Delete(strData, True)
 
-            Assert.Equal("Completed Successfully:  Updated (1)  Added (1)", strResult)
+            Assert.Equal("Completed Successfully:  Updated (1)  Added (1)|Completed Successfully|Completed Successfully:  Added (1)|Completed Successfully", strResult)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT v.strPartNumber + '|' + CAST(CAST(v.decPrice AS int) AS varchar) + '|' + CAST(CAST(v.decOnHand AS int) AS varchar) + '|' + i.strDesc FROM tblInvVend v INNER JOIN tblInv i ON i.strPartNumber = v.strPartNumber WHERE v.strVendName = 'Acme Supplies' ORDER BY v.strPartNumber", cn)
                 cn.Open()
                 Dim lstLinks As New List(Of String)
@@ -183,6 +224,8 @@ Namespace Forms
                     End While
                 End Using
                 Assert.Equal({"GADGET|25|0|Gadget", "SPROCKET|0|0|Sprocket", "WIDGET|22|40|Widget"}, lstLinks)
+                cmd.CommandText = "SELECT (SELECT strPartItemNumber + '|' + CAST(CAST(intQtyToUse AS int) AS varchar) FROM tblInvBOM WHERE strPartNumber = 'GADGET' AND strLocName = 'Main') + '|' + (SELECT strCustDesc + '|' + strCity FROM tblCustomers WHERE strCustName = 'HARBOUR') + '|' + (SELECT h.strVendName + '|' + d.strPartNumber + '|' + CAST(CAST(e.decOnOrder AS int) AS varchar) FROM tblOrderDocP h INNER JOIN tblOrderDocPDT d ON d.strOrdPDocID = h.strOrdPDocID INNER JOIN tblInvExt e ON e.strPartNumber = d.strPartNumber AND e.strLocName = 'Main' WHERE h.strOrdPDocID = 'SH-1')"
+                Assert.Equal("WIDGET|2|Harbour Hardware|Durban|Acme Supplies|WIDGET|5", CStr(cmd.ExecuteScalar()))
             End Using
         End Sub
 
