@@ -504,7 +504,7 @@ Partial Public Class frmVendor
                         Try
                             dbC.Open()
 
-                            Dim dbCmd As New SqlClient.SqlCommand("SELECT tblInv.strPartNumber, tblInv.strDesc, decOnHand As decSumOnHand,strCategory,tblInv.bitInvSerialType,strBarcode,decAvail AS decSumAvail,tblInvExt.strAcctSet,ISNULL(decSelling,0) decPrice,tblInvExt.strLocName FROM tblInv INNER JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber LEFT JOIN (SELECT top 1 decSelling,strPartNumber FROM tblInvPrice INNER JOIN tblPriceListsByDate ON tblInvPrice.uidPriceBasedID = tblPriceListsByDate.uidPriceBasedID WHERE @SQdteDate BETWEEN dteStartDate AND dteFinishDate) AS A ON tblInv.strPartNumber = A.strPartNumber WHERE intType = 1 ORDER BY tblInv.strPartNumber", dbC)
+                            Dim dbCmd As New SqlClient.SqlCommand("SELECT tblInv.strPartNumber, tblInv.strDesc, decOnHand As decSumOnHand,strCategory,tblInv.bitInvSerialType,strBarcode,decAvail AS decSumAvail,tblInvExt.strAcctSet,ISNULL(decSelling,0) decPrice,tblInvExt.strLocName FROM tblInv INNER JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber LEFT JOIN (SELECT MAX(decSelling) decSelling,strPartNumber FROM tblInvPrice INNER JOIN tblPriceListsByDate ON tblInvPrice.uidPriceBasedID = tblPriceListsByDate.uidPriceBasedID WHERE @SQdteDate BETWEEN dteStartDate AND dteFinishDate GROUP BY strPartNumber) AS A ON tblInv.strPartNumber = A.strPartNumber WHERE intType = 1 ORDER BY tblInv.strPartNumber", dbC)
                             ' The session date picks which price list date range applies.
                             dbCmd.Parameters.AddWithValue("SQdteDate", mSysVariables.dteSessionDate)
 

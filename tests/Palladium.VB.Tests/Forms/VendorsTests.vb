@@ -105,14 +105,15 @@ Namespace Forms
         <Fact>
         Public Sub VendorCardsSyncBringsTheSuppliersItemsPricesBOMCustomersAndOrders()
             ' The supplier is another company on the server: its widget and a sprocket the buyer lacks
-            ' in its store, the widget at the price of its current regular price list.
+            ' in its store, each at its price on the current regular price list.
             Dim strSupplier As String = server.CreateSampleCompany()
             Using cn As New SqlConnection(strSupplier), cmd As New SqlCommand("INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, strBuyUnit, strStockUnit, strSellUnit, decBuyToStock, bitInactive) VALUES ('SPROCKET', 'Sprocket', 1, 'GEN', 'Each', 'Each', 'Each', 1, 0);" &
                 "UPDATE tblInv SET strBarCode = '', bitInvSerialType = 0;" &
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAvail) VALUES ('WIDGET', 'Store', 'STOCK', 40, 35);" &
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAvail) VALUES ('SPROCKET', 'Store', 'STOCK', 5, 5);" &
                 "INSERT INTO tblPriceListsByDate (uidPriceBasedID, strPricelist, dteStartDate, dteFinishDate) VALUES ('6F1C2B4E-0D7A-4C55-9E1B-3A2D5C7E9F10', 'REGULAR', '2026-01-01', '2026-12-31');" &
-                "INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('6F1C2B4E-0D7A-4C55-9E1B-3A2D5C7E9F10', 'WIDGET', 'REGULAR', 22)", cn)
+                "INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('6F1C2B4E-0D7A-4C55-9E1B-3A2D5C7E9F10', 'WIDGET', 'REGULAR', 22);" &
+                "INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('6F1C2B4E-0D7A-4C55-9E1B-3A2D5C7E9F10', 'SPROCKET', 'REGULAR', 9)", cn)
                 cn.Open()
                 cmd.ExecuteNonQuery()
             End Using
@@ -223,7 +224,7 @@ Namespace Forms
                         lstLinks.Add(CStr(dr(0)))
                     End While
                 End Using
-                Assert.Equal({"GADGET|25|0|Gadget", "SPROCKET|0|0|Sprocket", "WIDGET|22|40|Widget"}, lstLinks)
+                Assert.Equal({"GADGET|25|0|Gadget", "SPROCKET|9|0|Sprocket", "WIDGET|22|40|Widget"}, lstLinks)
                 cmd.CommandText = "SELECT (SELECT strPartItemNumber + '|' + CAST(CAST(intQtyToUse AS int) AS varchar) FROM tblInvBOM WHERE strPartNumber = 'GADGET' AND strLocName = 'Main') + '|' + (SELECT strCustDesc + '|' + strCity FROM tblCustomers WHERE strCustName = 'HARBOUR') + '|' + (SELECT h.strVendName + '|' + d.strPartNumber + '|' + CAST(CAST(e.decOnOrder AS int) AS varchar) FROM tblOrderDocP h INNER JOIN tblOrderDocPDT d ON d.strOrdPDocID = h.strOrdPDocID INNER JOIN tblInvExt e ON e.strPartNumber = d.strPartNumber AND e.strLocName = 'Main' WHERE h.strOrdPDocID = 'SH-1')"
                 Assert.Equal("WIDGET|2|Harbour Hardware|Durban|Acme Supplies|WIDGET|5", CStr(cmd.ExecuteScalar()))
             End Using
