@@ -50,7 +50,7 @@ Partial Public Class frmSales
                             If Not String.IsNullOrWhiteSpace(flxSales.Item(I, 67)) Then
                                 totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 68)).Sum(Function(s) s.decIssueQty)
                             ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(I, 66)) Then
-                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 77)).Sum(Function(s) s.decIssueQty)
+                                totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, intId)).Sum(Function(s) s.decIssueQty)
                             ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(I, 88)) Then
                                 totalRows = (From s In listInvBinExtRowId Where s.intRowId = flxSales.Item(I, 90)).Sum(Function(s) s.decIssueQty)
                             ElseIf Not String.IsNullOrWhiteSpace(flxSales.Item(I, 92)) Then

@@ -255,6 +255,17 @@ Partial Public Class frmSales
                 End With
                 cmdLine.ExecuteNonQuery()
 
+                ' A line converted from a sales order (its number in StrSODocNum, its order line in
+                ' column 0, as LoadDocumentForConversion puts them) takes its quantity off the order.
+                If Not blnCredit AndAlso Len(CStr(flxSales(r, SalesGridCols.StrSODocNum))) > 0 Then
+                    Dim cmdRemain As New SqlClient.SqlCommand("UPDATE tblOrderDocDT SET decQtyRemaining = decQtyRemaining - @SQQty, decStockQtyRemain = decStockQtyRemain - @SQStockQty WHERE strOrdDocID = @SQOrder AND intLineNo = @SQLine", cn, Trans)
+                    cmdRemain.Parameters.AddWithValue("@SQQty", decQty)
+                    cmdRemain.Parameters.AddWithValue("@SQStockQty", decStockQty)
+                    cmdRemain.Parameters.AddWithValue("@SQOrder", CStr(flxSales(r, SalesGridCols.StrSODocNum)))
+                    cmdRemain.Parameters.AddWithValue("@SQLine", CInt(flxSales(r, SalesGridCols.Col0)))
+                    cmdRemain.ExecuteNonQuery()
+                End If
+
                 ' A line without a quantity (a note or a zero line) moves no stock and earns nothing.
                 If decStockQty <> 0 AndAlso blnDAStockMoved AndAlso CBool(flxSales(r, SalesGridCols.BitDAToSI)) Then
                     Dim cmdRev As New SqlClient.SqlCommand("SELECT TOP 1 ISNULL(intGLRevenue,0) FROM fnTblInvForLocJoin() tblInv LEFT JOIN tblInvExt ON tblInv.strPartNumber = tblInvExt.strPartNumber AND tblInv.strLocName = tblInvExt.strLocName LEFT JOIN tblAccountSets ON tblInvExt.strAcctSet = tblAccountSets.strAcctSet WHERE tblInv.strPartNumber = @SQPart AND (tblInv.strLocName = @SQLoc OR tblInv.strLocName IS NULL)", cn, Trans)

@@ -147,7 +147,7 @@ Namespace Forms
                 cn.Open()
                 cmd.ExecuteNonQuery()
             End Using
-            Dim strOrder As String = Nothing, strReloaded As String = Nothing, strConverted As String = Nothing
+            Dim strOrder As String = Nothing, strReloaded As String = Nothing, strConverted As String = Nothing, strInvoice As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -175,8 +175,8 @@ Namespace Forms
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
                                         frm.btnConvert.PerformClick()
                                         strConverted = frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0") & "|" & frm.nudTotal.Value.ToString("0.00", Globalization.CultureInfo.InvariantCulture)
-                                        ' Left unrecorded (discarded on closing): its bin check reads column 77, which the
-                                        ' conversion fills with the billing method, as the order line's row id.
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
                                     End Using
                                 End Sub,
                                 Function(dlg)
@@ -198,10 +198,13 @@ Namespace Forms
             End Using
             Assert.Equal("SO-000000001", strOrder)
             Assert.Equal("Blue Bay Traders|WIDGET|2", strReloaded)
-            ' 2 × 20.00 + 15 % tax; an order posts nothing and its whole quantity stays open.
+            ' 2 × 20.00 + 15 % tax; the converted invoice, recorded, posts it: stock out, the
+            ' customer's balance, and nothing left open on the order.
             Assert.Equal("Blue Bay Traders|WIDGET|2|46.00", strConverted)
-            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
-            Assert.Equal("2.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
+            Assert.Equal("46.00", Scalar(strCompany, "SELECT CAST(decTotal AS decimal(19,2)) FROM tblInvoiceDoc WHERE strInvDocID = '" & strInvoice & "' AND strOrdDocID = 'SO-000000001'"))
+            Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("46.00", Scalar(strCompany, "SELECT CAST(decBalDue AS decimal(19,2)) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
         End Sub
 
         <Fact>
