@@ -205,7 +205,7 @@ Partial Public Class frmSalesDeliveryAdvice
             For l As Integer = 1 To lngRows - 1
                 If CInt(flxSales.Item(l, 19)) = 1 Then
                     Dim dblBinQty As Object = listInvBinExtRowId.Where(Function(s)
-                                                                           Return s.intMainRowId = flxSales.Item(l, 0)
+                                                                           Return s.intRowId = flxSales.Item(l, 0)
                                                                        End Function).Sum(Function(s)
                                                                                              Return s.decIssueQty
                                                                                          End Function)

@@ -208,6 +208,68 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub DeliveryAdviceAgainstAnOrderIsRecordedAndReloaded()
+            ' The AR panel's Delivery Advice: an order for Blue Bay (in the category the picker lists,
+            ' delivered on advices) picked on its Convert, recorded and reloaded by its number; the
+            ' company links a delivery advice account.
+            Dim strCompany As String = StockedCompany()
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowDA = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'; " &
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkDelAdvice, bitIsLinkedAccount) VALUES ('1250', 'Delivery Advice Accrual', 1, 1, 9, 'ZAR', 1, 1)", cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim strAdvice As String = Nothing, strReloaded As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmSales(frmSales.SalesType.SalesOrder, False, False, False, "", "")
+                                        frm.Show()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 8, "20")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                    End Using
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Delivery Advice").Tag))
+                                    End Using
+                                    Using frm As frmSalesDeliveryAdvice = Application.OpenForms.OfType(Of frmSalesDeliveryAdvice)().Single()
+                                        frm.btnConvert.PerformClick()
+                                        frm.btnRecord.PerformClick()
+                                        strAdvice = frm.txtDocNumber.Text
+                                    End Using
+                                    Using frm As New frmSalesDeliveryAdvice
+                                        frm.Show()
+                                        frm.LoadDeliveryAdvice(strAdvice)
+                                        strReloaded = frm.txtCustNumber.Text & "|" & frm.txtSONumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0")
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim picker As frmSalesDocPicker = TryCast(dlg, frmSalesDocPicker)
+                                    If picker IsNot Nothing Then
+                                        If picker.flxPicker.Rows.Count < 2 Then Return False
+                                        picker.flxPicker(1, 0) = True
+                                        picker.GetType().GetMethod("flxPicker_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(picker, {picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0)})
+                                        picker.OK_Button.PerformClick()
+                                        Return True
+                                    End If
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("Blue Bay Traders|SO-000000001|WIDGET|2", strReloaded)
+            ' The widgets left stock on the advice and nothing is left to deliver on the order.
+            Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
+            Assert.Equal("20.00", Scalar(strCompany, "SELECT CAST(SUM(decAmount) AS decimal(19,2)) FROM tblJournalEnt WHERE intGLNumber = '1250'"))
+        End Sub
+
+        <Fact>
         Public Sub InvoiceCreditedIsReloadedAndTakesBackStockAndBalance()
             Dim strCompany As String = StockedCompany()
             Dim strCredit As String = Nothing, strReloaded As String = Nothing
