@@ -5,57 +5,63 @@
 ''' </summary>
 Public Module mEnums
 
+    ''' <summary>
+    ''' The document frmInvAdjustments keeps: 1 adjustment (tblInvAdjDoc, IAJ), 2 internal requisition
+    ''' (tblInvIntReqDoc, ICR), 3 issue of a requisition (tblInvIssReqDoc, IIR), 4 branch transfer order
+    ''' (tblInvTrfOrdDoc, BTO); each name stands where 001 uses it for that document. DataValid asks a
+    ''' bin of each line of types 1 and 3, the two that move stock from bins.
+    ''' </summary>
     Public Enum PL_AdjustmentDocType
-        InventoryAdjustment = 0
-        Adjustment = 0
-        Adjust = 0
-        StockAdj = 0
-        StockAdjustment = 0
-        InternalAdjustment = 0
-        ClassicAdjustment = 0
-        adjs = 0
-        InventoryAdjust = 0
-        PL_DocInvAdjustment = 0
-        INV_ADJ_IN_OUT = 0
-        Association_Adjustment = 0
-        Write_Off = 0
-        InternalRequisition = 1
-        InvIssReq = 1
-        FromIntIssueReq = 1
-        InternalRequisitions = 1
-        InventoryRequisition = 1
-        StockRequisition = 1
-        IssueInternalRequisition = 1
-        InternalRequest = 1
-        INR = 1
-        Internal = 1
-        PurchaseRequ = 1
-        PL_IRApproval = 1
-        IssueRequisition = 2
-        Issue = 2
+        InventoryAdjustment = 1
+        Adjustment = 1
+        Adjust = 1
+        StockAdj = 1
+        StockAdjustment = 1
+        InternalAdjustment = 1
+        ClassicAdjustment = 1
+        InventoryAdjust = 1
+        PL_DocInvAdjustment = 1
+        INV_ADJ_IN_OUT = 1
+        Association_Adjustment = 1
+        Write_Off = 1
+        Job = 1
+        Addition = 1
+        InternalRequisition = 2
+        InternalRequisitions = 2
+        InternalRequest = 2
+        INR = 2
+        ICR = 2
+        PL_IRApproval = 2
+        PL_DocInvAdjustmentReversed = 2
         FromIssue = 2
-        IssuesReturns = 2
-        PL_DocInvAdjustmentIssued = 2
-        Consumption = 2
-        Job = 2
-        BranchTransferOrder = 3
-        FromTransferOrder = 3
-        BTO = 3
-        IBT = 3
-        InterBranchTransfer = 3
-        Trf = 3
+        adjs = 2
+        BillCredit = 2
+        InterBranchTransfer = 2
+        IssueRequisition = 3
+        Issue = 3
+        IssuesReturns = 3
+        PL_DocInvAdjustmentIssued = 3
+        Consumption = 3
+        InvIssReq = 3
+        FromIntIssueReq = 3
+        IssueInternalRequisition = 3
+        Internal = 3
+        PurchaseRequ = 3
+        InvoiceRequest = 3
+        INVOICE = 3
         TransferAdj = 3
-        InventoryTransferFrom = 3
-        PL_DocInvAdjustmentTransferred = 3
+        InventoryRequisition = 3
+        BranchTransferOrder = 4
+        FromTransferOrder = 4
+        BTO = 4
+        IBT = 4
+        Trf = 4
+        InventoryTransferFrom = 4
+        PL_DocInvAdjustmentTransferred = 4
+        BackToOrder = 4
+        StockRequisition = 4
         InterBranchRequest = 4
-        ICR = 4
-        InvoiceRequest = 4
-        INVOICE = 4
-        BillCredit = 4
-        BackToOrder = 5
-        PL_DocInvAdjustmentReversed = 5
-        Revaluation = 6
-        Addition = 7
+        Revaluation = 4
     End Enum
 
     Public Enum PL_InvItemType

@@ -111,7 +111,7 @@ Partial Public Class frmInvAdjustments
                                     flxAdjustment(Row, 15) = False
                                 Else
                                     ' Serial/lot tracking needs both a serial type and a method.
-                                    ' It never applies to interbranch lines or revaluations.
+                                    ' It never applies to requisition or transfer order lines or revaluations.
                                     If CBool(dr(4)) And CBool(dr(5)) And optRevaluation.Checked = False Then
                                         flxAdjustment(Row, 14) = "Unassigned"
                                         flxAdjustment(Row, 15) = CBool(dr(4))

@@ -283,7 +283,7 @@ Partial Public Class frmInvAdjustments
                     If AdjustmentType = mEnums.PL_AdjustmentDocType.TransferAdj Then
                         If blnEnforceSecurity = True Then
                             ' The PIN is decrypted only to test whether one exists. It is required
-                            ' only for transfers when tblCoOpts enforces security.
+                            ' only for issues when tblCoOpts enforces security.
                             strPinNo = EncryptionHelper.DecryptString(emp.Item("strPinNo"), SystemVariables.PL_EncryptKeyOwnership)
                             intFingerprintCount = emp.Item("intFingerPrintCount")
 
@@ -400,7 +400,7 @@ Partial Public Class frmInvAdjustments
 
     Private Function CheckBinQtyandRowIds() As Boolean
         Try
-            ' Only transfers are checked; every other type passes.
+            ' Only issues are checked; every other type passes.
             If AdjustmentType = mEnums.PL_AdjustmentDocType.TransferAdj Then
                 For intIndex As Integer = 1 To flxAdjustment.Rows.Count - 1
                     ' Bin rows are matched to a grid line by intRowID. A line with no bin rows

@@ -86,11 +86,12 @@ Partial Public Class frmInvAdjustments
     ''' </summary>
     Private Sub FileRecord()
 
-        If AdjustmentType <> mEnums.PL_AdjustmentDocType.InternalAdjustment Then
-            Throw New InvalidUserOperationException("Recording this document type is not available.")
-        End If
-
         If Not DataValid() Then Exit Sub
+
+        If AdjustmentType <> mEnums.PL_AdjustmentDocType.InternalAdjustment Then
+            FileRecordDocument()
+            Exit Sub
+        End If
 
         Dim tran As SqlClient.SqlTransaction = Nothing
 
@@ -193,6 +194,156 @@ Partial Public Class frmInvAdjustments
                 blnCenterCalledByAuto = True
                 mnuAdjCenters.PerformClick()
             End If
+        Catch ex As Exception
+            Try
+                If tran IsNot Nothing Then tran.Rollback()
+            Catch
+            End Try
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Records an internal requisition (tblInvIntReqDoc/DT), an issue (tblInvIssReqDoc/DT/DTBin:
+    ''' the lines leave stock to the account through clInvEntry, one journal) or a branch transfer
+    ''' order (tblInvTrfOrdDoc/DT), as LoadDocument reads them back, under the next number the
+    ''' number lookup reads; a reopened requisition or order is written again under its own number.
+    ''' An issue converted from a requisition (whose number still shows) clears the requisition and
+    ''' names the issue on it.
+    ''' </summary>
+    Private Sub FileRecordDocument()
+
+        Dim blnIssue As Boolean = (AdjustmentType = mEnums.PL_AdjustmentDocType.IssueRequisition)
+        Dim strTable As String = "tblInvTrfOrdDoc", strID As String = "strInvTrfOrdDocID", strNumber As String = "intTrfOrdDocID"
+        If AdjustmentType = mEnums.PL_AdjustmentDocType.InternalRequisition Then
+            strTable = "tblInvIntReqDoc" : strID = "strInvIntReqDocID" : strNumber = "intIntReqDocID"
+        ElseIf blnIssue Then
+            strTable = "tblInvIssReqDoc" : strID = "strInvIssReqDocID" : strNumber = "intInvIssReqDocID"
+        End If
+
+        Dim tran As SqlClient.SqlTransaction = Nothing
+
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            tran = cn.BeginTransaction
+
+            Dim strSource As String = ""
+            Dim cmdNumber As New SqlClient.SqlCommand("SELECT " & strNumber & " FROM " & strTable & " WHERE " & strID & " = @SQDocNumber", cn, tran)
+            cmdNumber.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
+            Dim oNumber As Object = If(blnIssue, Nothing, cmdNumber.ExecuteScalar)
+            If oNumber IsNot Nothing AndAlso oNumber IsNot DBNull.Value Then
+                lngNextDocNumber = CLng(oNumber)
+                For Each strDelete As String In {strTable, strTable & "DT"}
+                    Dim cmdDelete As New SqlClient.SqlCommand("DELETE FROM " & strDelete & " WHERE " & strID & " = @SQDocNumber", cn, tran)
+                    cmdDelete.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
+                    cmdDelete.ExecuteNonQuery()
+                Next
+            Else
+                If blnIssue AndAlso lblDocNumber.Text.StartsWith("ICR") Then strSource = lblDocNumber.Text
+                cmdNumber.CommandText = "SELECT ISNULL(MAX(" & strNumber & "), 0) + 1 FROM " & strTable
+                lngNextDocNumber = CLng(cmdNumber.ExecuteScalar)
+                lblDocNumber.Text = GetNextDocNumber()
+            End If
+
+            Dim intDepartment As Integer = 0
+            If cboDepartment.SelectedIndex > 0 AndAlso PL_DepartmentsEnabled Then
+                intDepartment = CInt(Mid$(cboDepartment.Text, 1, 4))
+            End If
+
+            Dim lngInvTrackID As Long = 0
+            If blnIssue Then
+                ' The issued lines leave stock at their amount, posted against the account.
+                Dim InvEntry As New clInvEntry(tran, clInvEntry.InvEntryType.Adjustments, dtpBuildDate.Value, clInvEntry.eTIMSStockType.Adjustment)
+                For i As Integer = 1 To flxAdjustment.Rows.Count - 1
+                    Dim decQty As Decimal = CDec(flxAdjustment(i, ColAcc.ImpactQty))
+                    InvEntry.Add(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, -decQty, i, True, -CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
+                    Dim lngBinID As Long
+                    If decQty <> 0 AndAlso Long.TryParse(CStr(flxAdjustment(i, ColAcc.lngBinID)), lngBinID) AndAlso lngBinID > 0 Then
+                        InvEntry.AddBinEntries(CStr(flxAdjustment(i, ColAcc.PartNumber)), cboLocation.Text, -decQty, i, lngBinID)
+                    End If
+                Next
+                WriteJournalEnrtries(tran, InvEntry, intDepartment)
+                lngInvTrackID = InvEntry.InvTrackingID
+            End If
+
+            Dim cmd As New SqlClient.SqlCommand("", cn, tran)
+            Select Case strTable
+                Case "tblInvIntReqDoc"
+                    cmd.CommandText = "INSERT INTO tblInvIntReqDoc (strInvIntReqDocID, intIntReqDocID, dteJournalDate, dteSystemDate, bitCleared, strLocName, intAccount, strUserName, strEmpNumber, intDept, strComment, decTotal, strIssueType, strReasonCode) VALUES (@SQDocNumber, @SQNumber, @SQdteJournalDate, @SQdteSystemDate, 0, @SQstrLocName, @SQintAccount, @SQstrUserName, @SQstrEmpNumber, @SQintDept, @SQstrComment, @SQdecTotal, @SQstrIssueType, @SQstrReasonCode)"
+                Case "tblInvIssReqDoc"
+                    cmd.CommandText = "INSERT INTO tblInvIssReqDoc (strInvIssReqDocID, intInvIssReqDocID, dteJournalDate, bitCleared, strLocName, intAccount, strUserName, strEmpNumber, intDept, strComment, decTotal, strIssueType, strReasonCode, lngInvTrackID, lngJourID) VALUES (@SQDocNumber, @SQNumber, @SQdteJournalDate, 0, @SQstrLocName, @SQintAccount, @SQstrUserName, @SQstrEmpNumber, @SQintDept, @SQstrComment, @SQdecTotal, @SQstrIssueType, @SQstrReasonCode, @SQlngInvTrackID, @SQlngJourID)"
+                Case Else
+                    cmd.CommandText = "INSERT INTO tblInvTrfOrdDoc (strInvTrfOrdDocID, intTrfOrdDocID, dteJournalDate, dteSystemDate, bitCleared, strLocName, intAccount, strUserName, intDept, strComment, decTotal, strToLocName, dteReceivingDate, strDelMethodCode) VALUES (@SQDocNumber, @SQNumber, @SQdteJournalDate, @SQdteSystemDate, 0, @SQstrLocName, @SQintAccount, @SQstrUserName, @SQintDept, @SQstrComment, @SQdecTotal, @SQstrToLocName, @SQdteReceivingDate, @SQstrDelMethodCode)"
+            End Select
+            cmd.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
+            cmd.Parameters.AddWithValue("@SQNumber", lngNextDocNumber)
+            cmd.Parameters.AddWithValue("@SQdteJournalDate", dtpBuildDate.Value)
+            cmd.Parameters.AddWithValue("@SQdteSystemDate", Date.Today)
+            cmd.Parameters.AddWithValue("@SQstrLocName", cboLocation.Text)
+            cmd.Parameters.AddWithValue("@SQintAccount", GetAccountNumber(txtAcctNumber.Text))
+            cmd.Parameters.AddWithValue("@SQstrUserName", PL_oCurrentUser.UserName)
+            cmd.Parameters.AddWithValue("@SQstrEmpNumber", If(String.IsNullOrWhiteSpace(txtEmpNumber.Text), CObj(DBNull.Value), txtEmpNumber.Text))
+            cmd.Parameters.AddWithValue("@SQintDept", If(intDepartment = 0, CObj(DBNull.Value), intDepartment))
+            cmd.Parameters.AddWithValue("@SQstrComment", txtComment.Text)
+            cmd.Parameters.AddWithValue("@SQdecTotal", nudTotal.Value)
+            cmd.Parameters.AddWithValue("@SQstrIssueType", If(cmdStatusTypes.SelectedValue, CObj(DBNull.Value)))
+            cmd.Parameters.AddWithValue("@SQstrReasonCode", If(cboRequisitionReason.SelectedValue, CObj(DBNull.Value)))
+            cmd.Parameters.AddWithValue("@SQlngInvTrackID", lngInvTrackID)
+            cmd.Parameters.AddWithValue("@SQlngJourID", lngJournalID)
+            cmd.Parameters.AddWithValue("@SQstrToLocName", cboToLoc.Text)
+            cmd.Parameters.AddWithValue("@SQdteReceivingDate", dtpRequiredDate.Value)
+            cmd.Parameters.AddWithValue("@SQstrDelMethodCode", If(cboDelMethods.SelectedValue, CObj(DBNull.Value)))
+            cmd.ExecuteNonQuery()
+
+            ' A transfer order's lines all remain to be transferred; an issue keeps what was asked.
+            Dim strLineColumns As String = ", strEmpNumber) VALUES (@SQDocNumber, @SQintLineNo, @SQstrPartNumber, @SQdecQty, @SQdecUnitCost, @SQdecAmount, @SQstrEmpNumber)"
+            If blnIssue Then
+                strLineColumns = ", strEmpNumber, decReqQty) VALUES (@SQDocNumber, @SQintLineNo, @SQstrPartNumber, @SQdecQty, @SQdecUnitCost, @SQdecAmount, @SQstrEmpNumber, @SQdecReqQty)"
+            ElseIf strTable = "tblInvTrfOrdDoc" Then
+                strLineColumns = ", decQtyRemaining, decStockQty, decStockQtyRemain) VALUES (@SQDocNumber, @SQintLineNo, @SQstrPartNumber, @SQdecQty, @SQdecUnitCost, @SQdecAmount, @SQdecQty, @SQdecQty, @SQdecQty)"
+            End If
+
+            For i As Integer = 1 To flxAdjustment.Rows.Count - 1
+                Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO " & strTable & "DT (" & strID & ", intLineNo, strPartNumber, decQty, decUnitCost, decAmount" & strLineColumns, cn, tran)
+                cmdLine.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
+                cmdLine.Parameters.AddWithValue("@SQintLineNo", i)
+                cmdLine.Parameters.AddWithValue("@SQstrPartNumber", CStr(flxAdjustment(i, ColAcc.PartNumber)))
+                cmdLine.Parameters.AddWithValue("@SQdecQty", CDec(flxAdjustment(i, ColAcc.ImpactQty)))
+                cmdLine.Parameters.AddWithValue("@SQdecUnitCost", CDec(flxAdjustment(i, ColAcc.UOMCost)))
+                cmdLine.Parameters.AddWithValue("@SQdecAmount", CDec(flxAdjustment(i, ColAcc.ExtendedCost)))
+                cmdLine.Parameters.AddWithValue("@SQstrEmpNumber", If(String.IsNullOrWhiteSpace(txtEmpNumber.Text), CObj(DBNull.Value), txtEmpNumber.Text))
+                Dim decReqQty As Decimal
+                Decimal.TryParse(CStr(flxAdjustment(i, ColAcc.IssuedQty)), decReqQty)
+                cmdLine.Parameters.AddWithValue("@SQdecReqQty", decReqQty)
+                cmdLine.ExecuteNonQuery()
+
+                Dim lngBinID As Long
+                If blnIssue AndAlso Long.TryParse(CStr(flxAdjustment(i, ColAcc.lngBinID)), lngBinID) AndAlso lngBinID > 0 Then
+                    Dim cmdBin As New SqlClient.SqlCommand("INSERT INTO tblInvIssReqDocDTBin (strInvIssReqDocID, intLineNo, lngBinId, decQty) VALUES (@SQDocNumber, @SQintLineNo, @SQlngBinId, @SQdecQty)", cn, tran)
+                    cmdBin.Parameters.AddWithValue("@SQDocNumber", lblDocNumber.Text)
+                    cmdBin.Parameters.AddWithValue("@SQintLineNo", i)
+                    cmdBin.Parameters.AddWithValue("@SQlngBinId", lngBinID)
+                    cmdBin.Parameters.AddWithValue("@SQdecQty", CDec(flxAdjustment(i, ColAcc.ImpactQty)))
+                    cmdBin.ExecuteNonQuery()
+                End If
+            Next
+
+            If strSource <> "" Then
+                Dim cmdSource As New SqlClient.SqlCommand("UPDATE tblInvIntReqDoc SET strInvIssReqDocID = @SQIssue, bitCleared = 1 WHERE strInvIntReqDocID = @SQDocNumber", cn, tran)
+                cmdSource.Parameters.AddWithValue("@SQIssue", lblDocNumber.Text)
+                cmdSource.Parameters.AddWithValue("@SQDocNumber", strSource)
+                cmdSource.ExecuteNonQuery()
+            End If
+
+            tran.Commit()
+
+            LockDownAfterRecord()
         Catch ex As Exception
             Try
                 If tran IsNot Nothing Then tran.Rollback()

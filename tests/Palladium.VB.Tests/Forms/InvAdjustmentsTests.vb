@@ -23,30 +23,7 @@ Namespace Forms
 
         <Fact>
         Public Sub StockInAndOutMoveOnHandAndLedgerValue()
-            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
-                dir = dir.Parent
-            Loop
-            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
-            batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'STOCK', 'Each', 1, 0)")
-            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 10, 0, 10, 0, 25, 0)")
-            batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)")
-            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1)")
-            Dim strCompany As String = server.CreateCompany(batches.ToArray())
-            mSysVariables.PL_CurrentConnectionString = strCompany
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.cn = New SqlConnection(strCompany)
-            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
-            mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim strCompany As String = OpenCompany()
 
             Dim lstErrors As New List(Of String)
             Dim strNumbers As New List(Of String)
@@ -82,6 +59,81 @@ Namespace Forms
                 Assert.Equal("7.0000|18.5000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WID-1' AND strLocName = 'MAIN'"))
                 Assert.Equal("-6.50", value("SELECT CAST(CAST(SUM(decDebits - decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt WHERE intGLNumber = '1200'"))
                 Assert.Equal("2", value("SELECT COUNT(*) FROM tblInvAdjDoc"))
+            End Using
+        End Sub
+
+        ''' <summary>The sample company with WID-1 (10 at 2.50 in bin M1 of MAIN) and the given rows.</summary>
+        Private Function OpenCompany(ByVal ParamArray extra() As String) As String
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'STOCK', 'Each', 1, 0)")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 10, 0, 10, 0, 25, 0)")
+            batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1)")
+            batches.AddRange(extra)
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Return strCompany
+        End Function
+
+        <Fact>
+        Public Sub RequisitionTransferOrderAndIssueAreRecordedAndReloaded()
+            Dim strCompany As String = OpenCompany("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('BR2', 0, 'Branch', 0)",
+                                                   "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'BR2', 'STOCK', 0, 0, 0, 0, 0, 0)")
+            Dim lstErrors As New List(Of String)
+            Dim strDocs As New List(Of String)
+            DialogPlay.Play(Sub()
+                                ' Opened as the inventory browser opens each document kind.
+                                For Each type As mEnums.PL_AdjustmentDocType In {mEnums.PL_AdjustmentDocType.ICR, mEnums.PL_AdjustmentDocType.IBT, mEnums.PL_AdjustmentDocType.InvIssReq}
+                                    Dim strDoc As String
+                                    Using frm As New frmInvAdjustments
+                                        frm.SetAdjustmentType(type)
+                                        frm.Show()
+                                        frm.cboToLoc.SelectedIndex = frm.cboToLoc.FindStringExact("BR2")
+                                        Edit(frm, 1, 1, "WID-1")
+                                        Edit(frm, 1, 4, "3")
+                                        frm.btnRecord.PerformClick()
+                                        strDoc = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
+                                    End Using
+                                    Using frm As New frmInvAdjustments
+                                        frm.SetAdjustmentType(type)
+                                        frm.Show()
+                                        frm.LoadDocument(strDoc)
+                                        strDocs.Add(strDoc & " " & CStr(frm.flxAdjustment(1, 1)) & " " & CDec(frm.flxAdjustment(1, 4)).ToString("0.##") & If(frm.cboToLoc.Visible, " to " & frm.cboToLoc.Text, ""))
+                                    End Using
+                                Next
+                            End Sub,
+                            Function(dlg)
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.Empty(lstErrors)
+            Assert.Equal({"ICR-000000001 WID-1 3", "BTO-000000001 WID-1 3 to BR2", "IIR-000000001 WID-1 3"}, strDocs)
+
+            ' Only the issue moves stock: 3 of 10 leave at the average cost 2.50.
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("7.0000|17.5000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WID-1' AND strLocName = 'MAIN'"))
+                Assert.Equal("-7.50", value("SELECT CAST(CAST(SUM(decDebits - decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt WHERE intGLNumber = '1200'"))
             End Using
         End Sub
 

@@ -4526,7 +4526,10 @@ CREATE TABLE [dbo].[tblInvIntReqDoc] (
     [strComment] nvarchar(max) NULL,
     -- an inventory requisition's entry date and total (001's ClPODocsForPOApproval)
     [dteSystemDate] datetime NULL,
-    [decTotal] decimal(19,4) NULL DEFAULT 0
+    [decTotal] decimal(19,4) NULL DEFAULT 0,
+    -- the requisition's issue type and reason (frmInvAdjustments.LoadDocument)
+    [strIssueType] nvarchar(100) NULL,
+    [strReasonCode] nvarchar(100) NULL
 )
 GO
 
@@ -4569,7 +4572,10 @@ CREATE TABLE [dbo].[tblInvIssReqDoc] (
     [lngInvTrackID] bigint NULL,
     [intDept] int NULL,
     [lngJourID] bigint NULL,
-    [intInvIssReqDocID] int NULL
+    [intInvIssReqDocID] int NULL,
+    -- the issue's type and reason (frmInvAdjustments.LoadDocument)
+    [strIssueType] nvarchar(100) NULL,
+    [strReasonCode] nvarchar(100) NULL
 )
 GO
 
