@@ -157,12 +157,12 @@ Partial Public Class frmBrowserAR
     End Sub
 
     ''' <summary>
-    ''' What the customer's invoices in the filter's period earned, item by item: revenue (credit
-    ''' notes less), and, for users who may see item cost, their cost and gross profit.
+    ''' What the customer's invoices in the filter's period earned, item by item: revenue of their
+    ''' lines, and, for users who may see item cost, their cost and gross profit.
     ''' </summary>
     Private Sub RefreshCustProfitability()
         Try
-            Dim dt As DataTable = CustomerTable("SELECT T2.strPartNumber, MAX(T2.strPartDesc), SUM(CASE WHEN T1.intDocType = 1 THEN -1 ELSE 1 END * T2.decLineTotExc), SUM(CASE WHEN T1.intDocType = 1 THEN -1 ELSE 1 END * T2.decQty * T2.decCostEa) " &
+            Dim dt As DataTable = CustomerTable("SELECT T2.strPartNumber, MAX(T2.strPartDesc), SUM(T2.decLineTotExc), SUM(T2.decCOGS) " &
                                                 "FROM tblInvoiceDoc T1 INNER JOIN tblInvoiceDocDT T2 ON T1.strInvDocID = T2.strInvDocID WHERE T1.strCustName = @SQCustName AND T1.dteJournalDate BETWEEN @SQDateFrom AND @SQDateTo " &
                                                 "GROUP BY T2.strPartNumber ORDER BY T2.strPartNumber")
             Dim blnCost As Boolean = mSystemVariables.PL_oCurrentUser.InvShowItemCost

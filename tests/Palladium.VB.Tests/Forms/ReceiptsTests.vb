@@ -144,6 +144,16 @@ Namespace Forms
                             invoices.Add(CStr(browser.fgAgeAnalisis(r, "Invoice")) & "|" & CDec(browser.fgAgeAnalisis(r, "Total")).ToString("0.00"))
                         Next
                         Assert.Contains("INV-000000001|115.00", invoices)
+                        ' The profitability tab adds up the customer's invoice lines without a SQL error.
+                        Dim lstErrors As New List(Of String)
+                        DialogPlay.Play(Sub() browser.tcCustomerBrowser.SelectedTab = browser.tpCustProfability,
+                                        Function(dlg)
+                                            If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                            lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                            dlg.Close()
+                                            Return True
+                                        End Function)
+                        Assert.Empty(lstErrors)
                     End Using
                 Finally
                     frm.Dispose()
