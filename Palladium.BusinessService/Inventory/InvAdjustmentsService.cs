@@ -8,13 +8,13 @@ namespace Palladium.BusinessService.Inventory
 {
     /// <summary>
     /// Inventory adjustments and requisitions (as 001's frmInvAdjustments; the kind is
-    /// PL_AdjustmentDocType: 0 adjustment, 1 internal requisition, 2 issue of a requisition). An
+    /// PL_AdjustmentDocType: 1 adjustment, 2 internal requisition, 3 issue of a requisition). An
     /// adjustment moves each line's stock in (at its amount) or out (at average cost) against the
     /// document's account; an issue takes the stock out to the account; a requisition only asks.
     /// </summary>
     public class InvAdjustmentsService : ServiceBase
     {
-        private const int Adjustment = 0, InternalRequisition = 1, IssueRequisition = 2, EntryInventoryAdjustments = 3;
+        private const int Adjustment = 1, InternalRequisition = 2, IssueRequisition = 3, EntryInventoryAdjustments = 3;
 
         /// <summary>The document and line tables of a kind, its id and number columns.</summary>
         private static (string Doc, string Lines, string Id, string Number) Tables(int type) =>

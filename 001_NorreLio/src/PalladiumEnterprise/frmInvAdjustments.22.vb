@@ -214,8 +214,8 @@ Partial Public Class frmInvAdjustments
     ''' the lines leave stock to the account through clInvEntry, one journal) or a branch transfer
     ''' order (tblInvTrfOrdDoc/DT), as LoadDocument reads them back, under the next number the
     ''' number lookup reads; a reopened requisition or order is written again under its own number.
-    ''' An issue converted from a requisition (whose number still shows) clears the requisition and
-    ''' names the issue on it.
+    ''' An issue converted from a requisition (strDocToConvert) clears the requisition and names the
+    ''' issue on it.
     ''' </summary>
     Private Sub FileRecordDocument()
 
@@ -245,7 +245,7 @@ Partial Public Class frmInvAdjustments
                     cmdDelete.ExecuteNonQuery()
                 Next
             Else
-                If blnIssue AndAlso lblDocNumber.Text.StartsWith("ICR") Then strSource = lblDocNumber.Text
+                If blnIssue Then strSource = strDocToConvert
                 cmdNumber.CommandText = "SELECT ISNULL(MAX(" & strNumber & "), 0) + 1 FROM " & strTable
                 lngNextDocNumber = CLng(cmdNumber.ExecuteScalar)
                 lblDocNumber.Text = GetNextDocNumber()
@@ -334,7 +334,7 @@ Partial Public Class frmInvAdjustments
                 End If
             Next
 
-            If strSource <> "" Then
+            If Not String.IsNullOrEmpty(strSource) Then
                 Dim cmdSource As New SqlClient.SqlCommand("UPDATE tblInvIntReqDoc SET strInvIssReqDocID = @SQIssue, bitCleared = 1 WHERE strInvIntReqDocID = @SQDocNumber", cn, tran)
                 cmdSource.Parameters.AddWithValue("@SQIssue", lblDocNumber.Text)
                 cmdSource.Parameters.AddWithValue("@SQDocNumber", strSource)

@@ -72,8 +72,8 @@ namespace Palladium.ViewModels.Inventory
         private InvAdjustmentsDocEntity _selectedInvAdjustmentsDocEntity;
         public InvAdjustmentsDocEntity SelectedInvAdjustmentsDocEntity { get { return _selectedInvAdjustmentsDocEntity; } set { _selectedInvAdjustmentsDocEntity = value; RaisePropertyChanged(() => SelectedInvAdjustmentsDocEntity); } }
 
-        /// <param name="adjustmentType">PL_AdjustmentDocType: 0 adjustment, 1 internal requisition, 2 issue of a requisition.</param>
-        public InvAdjustmentsViewModel(int adjustmentType = 0)
+        /// <param name="adjustmentType">PL_AdjustmentDocType: 1 adjustment, 2 internal requisition, 3 issue of a requisition.</param>
+        public InvAdjustmentsViewModel(int adjustmentType = 1)
         {
             SelectedInvAdjustmentsDocEntity = InvAdjustmentsDocEntities[0];
             _loading = LoadData(adjustmentType);

@@ -93,7 +93,7 @@ Namespace Forms
         End Function
 
         <Fact>
-        Public Sub RequisitionTransferOrderAndIssueAreRecordedAndReloaded()
+        Public Sub RequisitionTransferOrderAndTheRequisitionsIssueAreRecordedAndReloaded()
             Dim strCompany As String = OpenCompany("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('BR2', 0, 'Branch', 0)",
                                                    "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'BR2', 'STOCK', 0, 0, 0, 0, 0, 0)")
             Dim lstErrors As New List(Of String)
@@ -105,9 +105,13 @@ Namespace Forms
                                     Using frm As New frmInvAdjustments
                                         frm.SetAdjustmentType(type)
                                         frm.Show()
-                                        frm.cboToLoc.SelectedIndex = frm.cboToLoc.FindStringExact("BR2")
-                                        Edit(frm, 1, 1, "WID-1")
-                                        Edit(frm, 1, 4, "3")
+                                        If type = mEnums.PL_AdjustmentDocType.InvIssReq Then
+                                            frm.btnConvert.PerformClick() ' the requisition is issued
+                                        Else
+                                            frm.cboToLoc.SelectedIndex = frm.cboToLoc.FindStringExact("BR2")
+                                            Edit(frm, 1, 1, "WID-1")
+                                            Edit(frm, 1, 4, "3")
+                                        End If
                                         frm.btnRecord.PerformClick()
                                         strDoc = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
                                     End Using
@@ -120,6 +124,11 @@ Namespace Forms
                                 Next
                             End Sub,
                             Function(dlg)
+                                If TypeOf dlg Is frmInvDocPicker Then
+                                    CType(dlg, frmInvDocPicker).strPickedDocNumber = "ICR-000000001"
+                                    dlg.DialogResult = DialogResult.OK
+                                    Return True
+                                End If
                                 If Not TypeOf dlg Is frmErrorDialog Then Return False
                                 lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
                                 dlg.Close()
@@ -128,10 +137,11 @@ Namespace Forms
             Assert.Empty(lstErrors)
             Assert.Equal({"ICR-000000001 WID-1 3", "BTO-000000001 WID-1 3 to BR2", "IIR-000000001 WID-1 3"}, strDocs)
 
-            ' Only the issue moves stock: 3 of 10 leave at the average cost 2.50.
+            ' Only the issue moves stock: 3 of 10 leave at the average cost 2.50; the requisition is cleared.
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal("IIR-000000001|1|3.0000", value("SELECT R.strInvIssReqDocID + '|' + CAST(R.bitCleared AS varchar) + '|' + CAST(D.decReqQty AS varchar) FROM tblInvIntReqDoc R INNER JOIN tblInvIssReqDocDT D ON D.strInvIssReqDocID = R.strInvIssReqDocID"))
                 Assert.Equal("7.0000|17.5000", value("SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WID-1' AND strLocName = 'MAIN'"))
                 Assert.Equal("-7.50", value("SELECT CAST(CAST(SUM(decDebits - decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt WHERE intGLNumber = '1200'"))
             End Using

@@ -65,12 +65,12 @@ namespace Palladium.Tests.Repository.Inventory
             Assert.Equal(0m, Value("SELECT SUM(decAmount) FROM tblJournalEnt WHERE lngJourID = " + result.JournalID));
             Assert.Equal(470m, Value("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1200'"));
             Assert.Equal(30m, Value("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '5200'"));
-            Assert.Equal(2, (await db.GetInvAdjustmentsGridData("ADJ-1", 0, false)).Count());
-            Assert.Equal(2L, await db.GetNextDocNumberInvAdjustments(0));
+            Assert.Equal(2, (await db.GetInvAdjustmentsGridData("ADJ-1", 1, false)).Count());
+            Assert.Equal(2L, await db.GetNextDocNumberInvAdjustments(1));
 
             var issue = await db.FileRecordInvAdjIssReq(Document("ISS-1", "6300", new InvAdjustmentsDocEntity { Number = "BOLT", Qty = 9m }));
             Assert.Equal(45m, Value("SELECT decBalance FROM tblAccounts WHERE intGLNumber = '6300'"));
-            Assert.Equal(issue.JournalID, (await db.GetInvAdjustmentsDetails("ISS-1", 2, false)).JournalID);
+            Assert.Equal(issue.JournalID, (await db.GetInvAdjustmentsDetails("ISS-1", 3, false)).JournalID);
         }
 
         [Fact]
