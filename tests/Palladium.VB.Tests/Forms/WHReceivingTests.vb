@@ -52,6 +52,7 @@ Namespace Forms
 
             Dim lstErrors As New List(Of String)
             Dim strNumber As String = ""
+            Dim strShown As String = ""
             DialogPlay.Play(Sub()
                                 Using panel As New frmMain_Warehouse
                                     OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Receiving").Tag))
@@ -60,6 +61,10 @@ Namespace Forms
                                     frm.LoadPOForReceiving("PO-000000001")
                                     frm.btnRecord.PerformClick()
                                     strNumber = If(frm.btnRecord.Enabled, "", frm.txtDocNumber.Text)
+                                    ' A new receipt, then Previous Number: the recorded one is shown again.
+                                    frm.btnNew.PerformClick()
+                                    frm.btnPrev.PerformClick()
+                                    strShown = frm.txtDocNumber.Text & "|" & frm.txtVendNumber.Text & "|" & (frm.flxPurchases.Rows.Count - 1)
                                 End Using
                             End Sub,
                             Function(dlg)
@@ -70,6 +75,8 @@ Namespace Forms
                             End Function)
             Assert.Empty(lstErrors)
             Assert.Equal("GR-000000001", strNumber)
+            Assert.StartsWith("GR-000000001|", strShown)
+            Assert.EndsWith("|1", strShown)
 
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
