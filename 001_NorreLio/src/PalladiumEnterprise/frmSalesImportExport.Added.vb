@@ -21,5 +21,33 @@ Partial Public Class frmSalesImportExport
         Return "QU-" & strNextDoc & lngNextSONumber
     End Function
 
+    ''' <summary>
+    ''' Load File reads the spreadsheet of the chosen item type into the grids through that type's
+    ''' loader; types without a loader here do nothing.
+    ''' </summary>
+    Private Sub btnLoadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadFile.Click
+        Select Case cboType.Text
+            Case "Invoices (Recurring)" : LoadINRecurring()
+            Case "Invoices (Standard Template)" : LoadSIStandard()
+            Case "Quotes (Standard Template)" : LoadSQStandard()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Import writes the loaded rows through the chosen item type's importer (recurring invoices are
+    ''' checked row by row); a refused row is shown as the loaders show theirs.
+    ''' </summary>
+    Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
+        Try
+            Select Case cboType.Text
+                Case "Invoices (Recurring)" : CheckINRecurring()
+                Case "Orders (Game Template)" : ImportSOGame()
+                Case "Quotes (Standard Template)" : ImportSQStandard()
+            End Select
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
 End Class
 End Namespace
