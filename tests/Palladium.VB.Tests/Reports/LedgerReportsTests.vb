@@ -122,6 +122,46 @@ Namespace Reports
             End Using
         End Sub
 
+        ''' <summary>Clicks the viewer's page where its report links to strLink, as the user clicks the linked text.</summary>
+        Private Shared Sub ClickLink(ByVal viewer As GrapeCity.ActiveReports.Viewer.Win.Viewer, ByVal strLink As String)
+            Dim page = viewer.Document.Pages(0)
+            Dim at = (From x In Enumerable.Range(0, CInt(page.Width * 20)) From y In Enumerable.Range(0, CInt(page.Height * 20))
+                      Where page.HyperLinkAt(New Drawing.PointF(x / 20.0F, y / 20.0F)) = strLink Select New Drawing.Point(x * 96 \ 20, y * 96 \ 20)).First()
+            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(viewer.Controls(0).Controls(0), {New MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0)})
+        End Sub
+
+        <Fact>
+        Public Sub GeneralLedgerDrillsDownToTheJournalEntryAndIsExported()
+            ' A third journal, kept as journal entry JE-000000001 as frmJournalEntry records it.
+            CreatePostedSampleCompany("INSERT INTO tblJournalEntryDoc (strJEDocID, lngJourID, dteSystemDate, dteJournalDate, strUserName, strComment, strCurrency, decExchange) VALUES ('JE-000000001', 3, '2026-06-10', '2026-06-10', 'Admin', 'Accrual', 'ZAR', 1)")
+            Post("JE-000000001", "Accrual", 0, "6000", 50D, False, "2400", 50D, True)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            Using frm = OpenReport(Of frmRptGeneral, frmRptGeneralSetup)("General Ledger", Sub(setup) setup.dtpFinish.Value = #6/30/2026#)
+                ' The entry's amount opens its journal, and the journal's line its document.
+                DialogPlay.Play(Sub() ClickLink(frm.Viewer1, "3"), Function(dlg) False)
+                Using journal As frmRptJournal = Application.OpenForms.OfType(Of frmRptJournal)().Single()
+                    DialogPlay.Play(Sub() ClickLink(journal.Viewer1, "JE-000000001,0,0,3"), Function(dlg) False)
+                End Using
+                Using doc As frmJournalEntry = Application.OpenForms.OfType(Of frmJournalEntry)().Single()
+                    Assert.Equal("JE-000000001", doc.txtDocNumber.Text)
+                End Using
+                Dim dteExport As Date = Date.Now.AddSeconds(-1)
+                ' The file is written to the temp folder, then handed to the desktop to open, which this
+                ' machine has none of (its error is shown and closed).
+                DialogPlay.Play(Sub() frm.tsmExport_PDF.PerformClick(),
+                    Function(dlg)
+                        Dim err As frmErrorDialog = TryCast(dlg, frmErrorDialog)
+                        If err Is Nothing OrElse err.txtErrorResolve.Text <> GetType(System.ComponentModel.Win32Exception).FullName Then Return False
+                        err.DialogResult = DialogResult.OK
+                        Return True
+                    End Function)
+                Dim files = New IO.DirectoryInfo(IO.Path.GetTempPath()).GetFiles("* - General Ledger_*.pdf").Where(Function(f) f.LastWriteTime >= dteExport).ToList()
+                Assert.True(files.Single().Length > 0)
+                files.ForEach(Sub(f) f.Delete())
+            End Using
+        End Sub
+
         <Fact>
         Public Sub CashBookShowsTheBanksReceiptsAndPayments()
             CreatePostedSampleCompany()

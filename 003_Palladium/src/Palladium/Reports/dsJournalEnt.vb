@@ -1,5 +1,6 @@
 ' Typed data set dsJournalEnt, read by arJournalEnt (DataMember tblJournalEnt); SalesFormJEReportViewModel fills it by column name.
-' EntryType and Module, with Source and Journal, make the link on each amount.
+' Module and EntryType, with Source and Journal, make the link on each amount; 001's journal viewers
+' fill them (8, 9) and Formula (10) by position.
 Namespace Palladium.Reports
 Public Class dsJournalEnt
     Inherits Global.System.Data.DataSet
@@ -48,6 +49,8 @@ Public Class dsJournalEnt
 
         Private columnModule As Global.System.Data.DataColumn
 
+        Private columnFormula As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "tblJournalEnt"
@@ -77,6 +80,7 @@ Public Class dsJournalEnt
             Me.columnCredits = MyBase.Columns("Credits")
             Me.columnEntryType = MyBase.Columns("EntryType")
             Me.columnModule = MyBase.Columns("Module")
+            Me.columnFormula = MyBase.Columns("Formula")
         End Sub
 
         Private Sub InitClass()
@@ -96,10 +100,12 @@ Public Class dsJournalEnt
             MyBase.Columns.Add(Me.columnDebits)
             Me.columnCredits = New Global.System.Data.DataColumn("Credits", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnCredits)
-            Me.columnEntryType = New Global.System.Data.DataColumn("EntryType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnEntryType)
             Me.columnModule = New Global.System.Data.DataColumn("Module", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnModule)
+            Me.columnEntryType = New Global.System.Data.DataColumn("EntryType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnEntryType)
+            Me.columnFormula = New Global.System.Data.DataColumn("Formula", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFormula)
         End Sub
 
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
