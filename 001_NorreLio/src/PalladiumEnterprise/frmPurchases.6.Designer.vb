@@ -27,7 +27,7 @@ Partial Class frmPurchases
         Dec_WarnPercent = decWarnPercent
     End Sub
 
-    Friend Sub New(ByVal PurchaseForm As frmPurchases.PurchaseType, Optional ByVal blnPOSync As Boolean = False)
+    Friend Sub New(Optional ByVal PurchaseForm As frmPurchases.PurchaseType = PurchaseType.PurchaseInvoice, Optional ByVal blnPOSync As Boolean = False)
         Try
             Dim objWeightListForm As New frmSalesItem_WeightList()
             Dim objItemWeight As New frmItemWeightList()

@@ -205,6 +205,9 @@ Partial Friend Class frmPurchases
     ''' <summary>
     ''' Posts an invoice converted from an order as ProcessPI does, and takes the invoiced
     ''' quantities off the order's remaining quantities, clearing the order when none remain.
+    ''' An invoice converted from GRVs (blnConvertingGV) takes no stock in, as the receipt did:
+    ''' its lines go against the GRV account and come off the GRVs' remaining quantities (the
+    ''' GRV in column 54), each GRV cleared when none remain.
     ''' </summary>
     Private Sub ProcessPIConvert()
         PostInvoice(strConvertingDocNumber)
@@ -254,7 +257,17 @@ Partial Friend Class frmPurchases
                 cmdLine.ExecuteNonQuery()
 
                 Dim decHomeExc As Decimal = Math.Round(LineTotalExc(intRow) * If(IsForeignDocument(), nudExchange.Value, 1D), 2)
-                objInv.Add(CStr(flxPurchases(intRow, 1)), CStr(flxPurchases(intRow, 3)), decSign * StockQty(intRow), intRow, True, decSign * decHomeExc, CDec(flxPurchases(intRow, 10)))
+                If blnConvertingGV Then
+                    GL.AddEntry(GL.LinkedAccounts.GRV, Math.Abs(decHomeExc), blnReturn, strComment, intDepartment)
+                    Dim cmdGRV As New SqlCommand("UPDATE tblOrderDocPGDT SET decBuyGRVQtyRemain = decBuyGRVQtyRemain - @SQBuyQty, decStockGRVQtyRemain = decStockGRVQtyRemain - @SQStockQty WHERE strOrdPGDocID = @SQGRV AND intLineNo = @SQLine; UPDATE tblOrderDocPG SET bitCleared = 1 WHERE strOrdPGDocID = @SQGRV AND NOT EXISTS (SELECT 1 FROM tblOrderDocPGDT WHERE strOrdPGDocID = @SQGRV AND decBuyGRVQtyRemain > 0)", cn, trn)
+                    cmdGRV.Parameters.AddWithValue("@SQGRV", CStr(flxPurchases(intRow, 54)))
+                    cmdGRV.Parameters.AddWithValue("@SQLine", CInt(flxPurchases(intRow, 60)))
+                    cmdGRV.Parameters.AddWithValue("@SQBuyQty", CDec(flxPurchases(intRow, 4)))
+                    cmdGRV.Parameters.AddWithValue("@SQStockQty", StockQty(intRow))
+                    cmdGRV.ExecuteNonQuery()
+                Else
+                    objInv.Add(CStr(flxPurchases(intRow, 1)), CStr(flxPurchases(intRow, 3)), decSign * StockQty(intRow), intRow, True, decSign * decHomeExc, CDec(flxPurchases(intRow, 10)))
+                End If
 
                 Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, 15), clTaxLine)
                 If oTax IsNot Nothing Then
@@ -263,7 +276,7 @@ Partial Friend Class frmPurchases
                     Next
                 End If
 
-                If OrderNumber.Length > 0 Then
+                If OrderNumber.Length > 0 AndAlso Not blnConvertingGV Then
                     Dim cmdRemain As New SqlCommand("UPDATE tblOrderDocPDT SET decBuyQtyRemain = decBuyQtyRemain - @SQBuyQty, decStockQtyRemain = decStockQtyRemain - @SQStockQty WHERE strOrdPDocID = @SQOrder AND strPartNumber = @SQPart AND intLineNo = @SQLine", cn, trn)
                     cmdRemain.Parameters.AddWithValue("@SQOrder", OrderNumber)
                     cmdRemain.Parameters.AddWithValue("@SQPart", CStr(flxPurchases(intRow, 1)))
@@ -273,7 +286,7 @@ Partial Friend Class frmPurchases
                     cmdRemain.ExecuteNonQuery()
                 End If
             Next
-            If OrderNumber.Length > 0 Then
+            If OrderNumber.Length > 0 AndAlso Not blnConvertingGV Then
                 Dim cmdCleared As New SqlCommand("UPDATE tblOrderDocP SET bitCleared = 1 WHERE strOrdPDocID = @SQOrder AND NOT EXISTS (SELECT 1 FROM tblOrderDocPDT WHERE strOrdPDocID = @SQOrder AND decBuyQtyRemain > 0)", cn, trn)
                 cmdCleared.Parameters.AddWithValue("@SQOrder", OrderNumber)
                 cmdCleared.ExecuteNonQuery()

@@ -319,7 +319,7 @@ Partial Public Class frmWHReceiving
                 Dim decBuyQty As Decimal = CDec(flxPurchases.Item(r, GRVGrid.ReceivedQty))
                 Dim decStockQty As Decimal = CDec(flxPurchases.Item(r, GRVGrid.RecdStockQty))
 
-                Dim cmdLine As New SqlCommand("INSERT INTO tblOrderDocPGDT (strOrdPGDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decStockQty, decBuyGRVQtyRemain, decStockGRVQtyRemain, decBuyQtyRemain, decStockQtyRemain, decPriceEaExc, decLineTotExc, intType, strTaxCode, decEaIncTax, decEaIncTaxF, decLineTaxAmt, decLineTaxAmtF, decTotIncTaxF, strOrdSODocID, strStockUnit) VALUES (@SQDocNumber, @SQLine, @SQPart, @SQDesc, @SQLocation, @SQBuyQty, @SQStockQty, @SQBuyQty, @SQStockQty, @SQBuyQty, @SQStockQty, @SQPriceExc, @SQTotExc, @SQType, @SQTaxCode, @SQPrice, @SQPriceF, @SQTax, @SQTaxF, @SQTotIncF, @SQSODoc, @SQStockUnit)", cn, trn)
+                Dim cmdLine As New SqlCommand("INSERT INTO tblOrderDocPGDT (strOrdPGDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decStockQty, decBuyGRVQtyRemain, decStockGRVQtyRemain, decBuyQtyRemain, decStockQtyRemain, decPriceEaExc, decLineTotExc, intType, strTaxCode, decEaIncTax, decEaIncTaxF, decLineTaxAmt, decLineTaxAmtF, decTotIncTaxF, strOrdSODocID, strStockUnit, strBuyUnit) VALUES (@SQDocNumber, @SQLine, @SQPart, @SQDesc, @SQLocation, @SQBuyQty, @SQStockQty, @SQBuyQty, @SQStockQty, @SQBuyQty, @SQStockQty, @SQPriceExc, @SQTotExc, @SQType, @SQTaxCode, @SQPrice, @SQPriceF, @SQTax, @SQTaxF, @SQTotIncF, @SQSODoc, @SQStockUnit, @SQBuyUnit)", cn, trn)
                 With cmdLine.Parameters
                     .AddWithValue("@SQDocNumber", strDocNumber)
                     .AddWithValue("@SQLine", r)
@@ -339,6 +339,7 @@ Partial Public Class frmWHReceiving
                     .AddWithValue("@SQTotIncF", If(bMCEnabled, decAmountF + CDec(Val(flxPurchases(r, GRVGrid.Tax))), 0D))
                     .AddWithValue("@SQSODoc", CStr(flxPurchases(r, GRVGrid.CopiedDoc1)))
                     .AddWithValue("@SQStockUnit", CStr(flxPurchases(r, GRVGrid.Unit1)))
+                    .AddWithValue("@SQBuyUnit", CStr(flxPurchases(r, GRVGrid.Unit)))
                 End With
                 cmdLine.ExecuteNonQuery()
 

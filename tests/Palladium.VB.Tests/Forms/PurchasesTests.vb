@@ -36,19 +36,20 @@ Namespace Forms
             End Using
         End Function
 
-        <Fact>
-        Public Sub OrderForAcmeIsInvoicedIntoStockTheVendorsBalanceAndTheLedger()
-            ' The store the widgets are kept in, its receiving bin, under a stock account set; a tender on account.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)",
-                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 0, 0, 0, 1, 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-                "UPDATE tblInv SET strAcctSet = 'STOCK', strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strExtendedDesc = '', decMass = 0, decVolumetricWeight = 0, strUnitOfMeasure = '', strDimProCode = '', decCostOnPO = 0, bitUseLPPOnPO = 0 WHERE strPartNumber = 'WIDGET'",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Account', 'On account', '2000', 0, 1, 2)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0)")
+        ' The store the widgets are kept in, its receiving bin, under a stock account set; a tender on account.
+        Private Shared ReadOnly StockSetup As String() = {
+            "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)",
+            "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)",
+            "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 0, 0, 0, 1, 1)",
+            "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+            "UPDATE tblInv SET strAcctSet = 'STOCK', strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strExtendedDesc = '', decMass = 0, decVolumetricWeight = 0, strUnitOfMeasure = '', strDimProCode = '', decCostOnPO = 0, bitUseLPPOnPO = 0 WHERE strPartNumber = 'WIDGET'",
+            "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Account', 'On account', '2000', 0, 1, 2)",
+            "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0)"}
+
+        ''' <summary>The administrator signed in to the company in June 2026, its year open.</summary>
+        Private Shared Sub SignIn()
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN"}
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .APReceiving = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.dteCurrentYearBegan = #1/1/2026#
@@ -58,6 +59,12 @@ Namespace Forms
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
+        End Sub
+
+        <Fact>
+        Public Sub OrderForAcmeIsInvoicedIntoStockTheVendorsBalanceAndTheLedger()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup)
+            SignIn()
 
             Dim strOrder As String, strInvoice As String
             Using main As New frmMain
@@ -127,6 +134,56 @@ Namespace Forms
             Assert.Equal(strTotal, Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
             Assert.Equal(strTotal, Scalar(strCompany, "SELECT decInvAmount FROM tblVendTrans WHERE strInvPDocID = 'PI-000000001'"))
             Assert.Equal(strTotal & "|" & strTotal, Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'PI-000000001'"))
+        End Sub
+
+        <Fact>
+        Public Sub OrderReceivedOnAGRVIsInvoicedFromThePanelAgainstTheGRVAccount()
+            ' An open order for five widgets at 12.00; the goods received (GRV) account linked.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup.Concat({
+                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)",
+                "INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-000000001', 1, 'Acme Supplies', '2026-06-10', 'R-1', 69, 0, 0, 'ZAR', 1, 60, 9)",
+                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')"}).ToArray())
+            SignIn()
+
+            Dim strInvoice As String
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                ' The order received on its GRV as Warehouse > Receiving records it.
+                DialogPlay.Play(Sub()
+                                    Using grv As New frmWHReceiving
+                                        grv.Show()
+                                        grv.LoadPOForReceiving("PO-000000001")
+                                        grv.btnRecord.PerformClick()
+                                    End Using
+                                End Sub, Function(dlg) False)
+                ' The AP panel's Purchases item, then the GRV picked for conversion and recorded.
+                Using panel As New frmMain_AP
+                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Purchases").Tag))
+                End Using
+                Using pi As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
+                    DialogPlay.Play(Sub() pi.btnConvertGRV.PerformClick(),
+                        Function(dlg)
+                            Dim picker = TryCast(dlg, frmPurchasesDocPicker)
+                            If picker Is Nothing Then Return False
+                            picker.lvwPurchDocs.Items(0).Checked = True
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    pi.txtVendInvNo.Text = "ACME-8"
+                    pi.txtShipTo.Text = "Main store"
+                    pi.cboPayment.SelectedItem = "Account"
+                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                    strInvoice = pi.txtDocNumber.Text
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("PI-000000001", strInvoice)
+
+            ' Stock came in once, on the GRV; the GRV is cleared and its account back to nil; the vendor owes the total.
+            Assert.Equal("5.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("1|0.0000", Scalar(strCompany, "SELECT CAST(CAST(G.bitCleared AS bit) AS varchar) + '|' + CAST(D.decBuyGRVQtyRemain AS varchar) FROM tblOrderDocPG G INNER JOIN tblOrderDocPGDT D ON D.strOrdPGDocID = G.strOrdPGDocID"))
+            Assert.Equal("0.00", Scalar(strCompany, "SELECT CAST(SUM(decDebits - decCredits) AS decimal(19,2)) FROM tblJournalEnt WHERE intGLNumber = '2150'"))
+            Assert.Equal(Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDocP"), Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
         End Sub
 
     End Class
