@@ -180,6 +180,7 @@ Partial Public Class frmSales
         btnAdjust.Enabled = True
         btnCRM.Enabled = True
         btnRecord.Enabled = False
+        btnSave.Enabled = True
         btnCheckContainers.Enabled = False
         btnUpsellItem.Enabled = False
 

@@ -473,6 +473,10 @@ Partial Public Class frmSales
             ' The tax line of each row, from its tax code and the item's exemptions.
             oTaxCodes = New clTaxCodes(modTxFunctions.PL_TaxType.Sales, cn)
             For r As Integer = 1 To flxSales.Rows.Count - 1
+                ' The sell-from-stock factor is the item's, read from tblInv as the other loaders read it.
+                Dim cmdInv As New SqlClient.SqlCommand("SELECT decSellFromStock FROM tblInv WHERE strPartNumber = @SQPart", cn)
+                cmdInv.Parameters.AddWithValue("@SQPart", CStr(flxSales(r, COL_PARTNO)))
+                flxSales(r, decSellFromStockCol) = NullAmount(cmdInv.ExecuteScalar())
                 If oTaxCodes.TaxNotSetup OrElse Len(CStr(flxSales(r, COL_TAX_CODE))) = 0 Then Continue For
                 Dim oExemptions As New clTaxExemptions
                 Dim cmdEx As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)

@@ -1,6 +1,6 @@
 ' 001's bulk re-issue of recurring sales entries (frmSalesREBulk, opened by the Recall Bulk button
-' of the sales form that the AR panel's Sales item opens): a saved entry (tblSalesRE/DT as the sales
-' form's Save writes them) is issued as a new invoice through the sales form's own recording,
+' of the sales form that the AR panel's Sales item opens): an entry saved by the sales form's own Save
+' after recording an invoice is issued as a new invoice through the sales form's own recording,
 ' against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
@@ -19,7 +19,7 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        ''' <summary>Blue Bay Traders' "Monthly" entry (two widgets at 20.00, standard rate) issued in bulk: an invoice of the entry's total, two widgets out and the customer owing it.</summary>
+        ''' <summary>Blue Bay Traders' invoice (two widgets at 20.00, standard rate) saved as "Monthly" and issued in bulk: a second invoice of the same total, two more widgets out and the customer owing both.</summary>
         <Fact>
         Public Sub SavedEntryIsIssuedAgainAsANewInvoice()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
@@ -30,9 +30,7 @@ Namespace Forms
                 "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
                 "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)",
-                "UPDATE tblCustomers SET intDelMethod = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'",
-                "INSERT INTO tblSalesRE VALUES ('Monthly', NULL, 'Blue Bay Traders', '', '', 'Monthly widgets', 40, 6, 46, '', 0, NULL, NULL, '', 0, 0, 'Account')",
-                "INSERT INTO tblSalesREDT VALUES ('Monthly', 1, 'WIDGET', 'MAIN', 'Widget', 2, 'Each', 20, 'S', 6, 40, NULL, 1, 1, '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', '', 0, 0, 2, 'Each', 1, NULL)")
+                "UPDATE tblCustomers SET intDelMethod = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -50,6 +48,16 @@ Namespace Forms
                                         OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
                                     End Using
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.txtReference.Text = "Monthly widgets"
+                                        SalesTests.Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        SalesTests.Edit(frm.flxSales, 1, 4, "2")
+                                        SalesTests.Edit(frm.flxSales, 1, 8, "20")
+                                        SalesTests.Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                        frm.btnSave.PerformClick()
                                         frm.btnRecallBulk.PerformClick()
                                         Using frmBulk As frmSalesREBulk = Application.OpenForms.OfType(Of frmSalesREBulk)().Single()
                                             frmBulk.btnCheckAll.PerformClick()
@@ -59,7 +67,11 @@ Namespace Forms
                                     End Using
                                 End Sub,
                                 Function(dlg)
-                                    If dlg.GetType().Name = "MessageBoxForm" Then
+                                    Dim picker As frmSalesREPicker = TryCast(dlg, frmSalesREPicker)
+                                    If picker IsNot Nothing Then
+                                        picker.txtName.Text = "Monthly"
+                                        picker.OK_Button.PerformClick()
+                                    ElseIf dlg.GetType().Name = "MessageBoxForm" Then
                                         ' Yes to "not a Delivery Day" (none is set up); the bulk run's notice only has OK, its answer unread.
                                         dlg.DialogResult = DialogResult.Yes
                                     Else
@@ -69,12 +81,14 @@ Namespace Forms
                                 End Function)
                 mSystemVariables.MainForm = Nothing
             End Using
-            Assert.Equal("IN-000000001", strIssued)
+            Assert.Equal("IN-000000002", strIssued)
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
-                Assert.Equal(46D, CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001' AND strCustName = 'Blue Bay Traders' AND strReference = 'Monthly widgets'", cn).ExecuteScalar()))
-                Assert.Equal(8D, CDec(New SqlCommand("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET'", cn).ExecuteScalar()))
-                Assert.Equal(46D, CDec(New SqlCommand("SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'", cn).ExecuteScalar()))
+                Assert.Equal(46D, CDec(New SqlCommand("SELECT decTotal FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000002' AND strCustName = 'Blue Bay Traders' AND strReference = 'Monthly widgets'", cn).ExecuteScalar()))
+                ' The entry keeps the reloaded invoice line's stock unit and the item's sell-from-stock factor.
+                Assert.Equal("Each|1", CStr(New SqlCommand("SELECT strStockUnit + '|' + CAST(CAST(decSellFromStock AS int) AS nvarchar) FROM tblSalesREDT WHERE strREName = 'Monthly'", cn).ExecuteScalar()))
+                Assert.Equal(6D, CDec(New SqlCommand("SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET'", cn).ExecuteScalar()))
+                Assert.Equal(92D, CDec(New SqlCommand("SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'", cn).ExecuteScalar()))
             End Using
         End Sub
 

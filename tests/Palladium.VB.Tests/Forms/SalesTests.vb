@@ -19,7 +19,7 @@ Namespace Forms
         End Sub
 
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
-        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+        Friend Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Assert.True(flx.StartEditing(row, col))
             flx.Editor.Text = strValue
             flx.FinishEditing(False)
