@@ -94,7 +94,7 @@ Partial Public Class frmManufacturePostWIP
             Dim lngAvail As Decimal = CDec(flxInventory(row, 19))
             Dim strDefaultBin As String = CStr(flxInventory(row, 22))
             Dim IsPartOfAssembly As Boolean = CBool(flxInventory(row, 15))
-            Dim strDocId As Integer = CInt(flxInventory(row, 17))
+            Dim strDocId As String = CStr(flxInventory(row, 17))
             Dim i As Integer = -1
             Dim isBinPickerNeeded As Boolean = False
 

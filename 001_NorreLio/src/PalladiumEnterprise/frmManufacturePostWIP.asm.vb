@@ -30,7 +30,7 @@ Partial Public Class frmManufacturePostWIP
             For i As Integer = 1 To flxInventory.Rows.Count - 1
                 Dim decQty As Decimal = CDec(flxInventory(i, 9)) - CDec(flxInventory(i, 8))
                 If Len(CStr(flxInventory(i, 2))) = 0 OrElse decQty = 0 Then Continue For
-                objInvEntry.Add(CStr(flxInventory(i, 2)), CStr(flxInventory(i, 4)), decQty, i, True, Math.Sign(decQty) * CDec(flxInventory(i, 11)))
+                objInvEntry.Add(CStr(flxInventory(i, 2)), CStr(flxInventory(i, 4)), decQty, i)
                 For Each entry As InvBinExt In listInvBinExtRowId.Where(Function(x) x.intRowId = CInt(flxInventory(i, 17)) AndAlso x.decIssueQty > 0)
                     objInvEntry.AddBinEntries(entry.strPartNumber, entry.strLocName, Math.Sign(decQty) * entry.decIssueQty, i, entry.lngBinId)
                 Next
@@ -89,7 +89,12 @@ Partial Public Class frmManufacturePostWIP
                 cmdLine.Parameters.AddWithValue("@SQPost", CDec(flxInventory(i, 8)))
                 cmdLine.Parameters.AddWithValue("@SQReturn", CDec(flxInventory(i, 9)))
                 cmdLine.Parameters.AddWithValue("@SQPostedAmt", CDec(flxInventory(i, 10)))
-                cmdLine.Parameters.AddWithValue("@SQPostAmt", CDec(flxInventory(i, 11)))
+                ' The amount posted is the value the line took out of stock (or brought back) at its cost.
+                Dim decPostAmt As Decimal = 0
+                For k As Integer = 0 To objInvEntry.EntriesCount - 1
+                    If objInvEntry(k).LineNo = i Then decPostAmt += If(objInvEntry(k).AmountAssetIsCredit, objInvEntry(k).AmountAsset, -objInvEntry(k).AmountAsset)
+                Next
+                cmdLine.Parameters.AddWithValue("@SQPostAmt", decPostAmt)
                 cmdLine.ExecuteNonQuery()
                 For Each entry As InvBinExt In listInvBinExtRowId.Where(Function(x) x.intRowId = CInt(flxInventory(i, 17)) AndAlso x.decIssueQty > 0)
                     Dim cmdBin As New SqlCommand("INSERT INTO tblManWIPCompInvBin (strWIPDocId, intLineNo, lngBinId, decQty) VALUES (@SQDocID, @SQLine, @SQBin, @SQQty)", cn, tran)
