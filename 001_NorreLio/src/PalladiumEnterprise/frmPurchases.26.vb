@@ -34,6 +34,21 @@ Partial Friend Class frmPurchases
         End Try
     End Sub
 
+    ' The approver's Approve button, shown when the form is opened from the documents awaiting approval.
+    Private Sub btnApprove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnApprove.Click
+        Try
+            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+            btnApprove.Enabled = False
+            btnDecline.Enabled = False
+            ButtonApproveClicked(txtDocNumber.Text)
+            If frmPODocsApproval IsNot Nothing Then
+                frmPODocsApproval.BindIRPOData()
+            End If
+        Finally
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
+    End Sub
+
     'Function run when user clicks 'Approve' button
     'Checks for current user's approval limit to see if it is sufficient enough
     'to approve the transaction limit.
