@@ -259,7 +259,7 @@ Partial Friend Class frmPurchases
     ' ----------------------------------------------------------------------------------------
     Public checkifUsingApprovals As New ClPOApprovers
 
-    Public GetLimitsPO As ClPOApprovers
+    Public GetLimitsPO As New ClPOApprovers
 
     ''' <summary>
     ''' DataTable is a reference type and this field is Public. Code outside the form can hold the

@@ -23,13 +23,13 @@ Namespace Forms
         End Sub
 
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
-        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+        Friend Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Assert.True(flx.StartEditing(row, col))
             flx.Editor.Text = strValue
             flx.FinishEditing(False)
         End Sub
 
-        Private Shared Function Scalar(ByVal strCompany As String, ByVal strSql As String) As String
+        Friend Shared Function Scalar(ByVal strCompany As String, ByVal strSql As String) As String
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand(strSql, cn)
                 cn.Open()
                 Return String.Format(Globalization.CultureInfo.InvariantCulture, "{0}", cmd.ExecuteScalar())
@@ -37,7 +37,7 @@ Namespace Forms
         End Function
 
         ' The store the widgets are kept in, its receiving bin, under a stock account set; a tender on account.
-        Private Shared ReadOnly StockSetup As String() = {
+        Friend Shared ReadOnly StockSetup As String() = {
             "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)",
             "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)",
             "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 0, 0, 0, 1, 1)",
@@ -47,7 +47,7 @@ Namespace Forms
             "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0)"}
 
         ''' <summary>The administrator signed in to the company in June 2026, its year open.</summary>
-        Private Shared Sub SignIn()
+        Friend Shared Sub SignIn()
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .APReceiving = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -59,6 +59,24 @@ Namespace Forms
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
+        End Sub
+
+        ''' <summary>The vendor button's picker, its first vendor (the sample's Acme Supplies) taken once the list has settled.</summary>
+        Friend Shared Sub PickAcme(ByVal po As frmPurchases)
+            Dim intQuietTicks As Integer
+            DialogPlay.Play(Sub() po.cmdVendLookup.PerformClick(),
+                Function(dlg)
+                    Dim picker = TryCast(dlg, frmVendorPickerNew)
+                    If picker Is Nothing Then Return False
+                    Dim ctl = TryCast(GetType(frmVendorPickerNew).GetProperty("_pickercontrol", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(picker), Global.Palladium.Controls.VendWinPickerControl)
+                    If picker.tmrCapture.Enabled OrElse ctl Is Nothing OrElse ctl.thisView Is Nothing OrElse ctl.thisView.RowCount = 0 Then intQuietTicks = 0 : Return True
+                    intQuietTicks += 1
+                    If intQuietTicks < 3 Then Return True
+                    ctl.thisView.FocusedRowHandle = 0
+                    picker.OK_Button.PerformClick()
+                    Return True
+                End Function)
+            Assert.Equal("Acme Supplies", po.txtVendNumber.Text)
         End Sub
 
         <Fact>
@@ -73,20 +91,7 @@ Namespace Forms
                 ' five widgets typed into the first line, then Record.
                 Using po As New frmPurchases(frmPurchases.PurchaseType.PurchaseOrder, False)
                     DialogPlay.Play(Sub() po.Show(), Function(dlg) False)
-                    Dim intQuietTicks As Integer
-                    DialogPlay.Play(Sub() po.cmdVendLookup.PerformClick(),
-                        Function(dlg)
-                            Dim picker = TryCast(dlg, frmVendorPickerNew)
-                            If picker Is Nothing Then Return False
-                            Dim ctl = TryCast(GetType(frmVendorPickerNew).GetProperty("_pickercontrol", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(picker), Global.Palladium.Controls.VendWinPickerControl)
-                            If picker.tmrCapture.Enabled OrElse ctl Is Nothing OrElse ctl.thisView Is Nothing OrElse ctl.thisView.RowCount = 0 Then intQuietTicks = 0 : Return True
-                            intQuietTicks += 1
-                            If intQuietTicks < 3 Then Return True
-                            ctl.thisView.FocusedRowHandle = 0
-                            picker.OK_Button.PerformClick()
-                            Return True
-                        End Function)
-                    Assert.Equal("Acme Supplies", po.txtVendNumber.Text)
+                    PickAcme(po)
                     DialogPlay.Play(Sub() Edit(po.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
                     DialogPlay.Play(Sub() Edit(po.flxPurchases, 1, 4, "5"), Function(dlg) False)
                     po.txtShipTo.Text = "Main store"
