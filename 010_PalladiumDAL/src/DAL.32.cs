@@ -120,6 +120,7 @@ namespace Palladium.DAL
                                 invDocDTBin.lngBinId = Convert.ToInt64(objSqlDataReader.GetValue(objSqlDataReader.GetOrdinal("lngBinId")).ToString());
                                 invDocDTBin.strBinCode = Convert.ToString(objSqlDataReader.GetValue(objSqlDataReader.GetOrdinal("strBinCode")));
                                 invDocDTBin.decQty = Convert.ToDecimal(objSqlDataReader.GetValue(objSqlDataReader.GetOrdinal("decQty")).ToString());
+                                invDocDTBin.strPartNum = Convert.ToString(objSqlDataReader.GetValue(objSqlDataReader.GetOrdinal("strPartNum")));
                                 lstInvDocDTBin.Add(invDocDTBin);
                             }
                         }

@@ -51,6 +51,7 @@ Partial Friend Class frmPurchases
     ''' from tblInvoiceDocPDT, as LoadDocument shows an order.
     ''' </summary>
     Friend Sub LoadPI(ByVal DocNumber As String)
+        Dim strFrom As String = ""
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             blnDontCalcTotals = True
@@ -73,8 +74,18 @@ Partial Friend Class frmPurchases
                 nudSubTotal.Value = CDec(rdr("decSubTotal"))
                 nudVAT.Value = CDec(rdr("decVAT"))
                 nudTotal.Value = CDec(rdr("decTotal"))
+                strFrom = CStr(If(IsDBNull(rdr("strOrdPDocID")), "", rdr("strOrdPDocID")))
             End Using
             LoadDocumentLines("SELECT * FROM tblInvoiceDocPDT WHERE strInvPDocID = @SQDocNumber ORDER BY intLineNo", DocNumber)
+            ' An invoice converted from a GRV (the header's strOrdPDocID) keeps the GRV on its lines
+            ' (column 54), as the conversion set it, so a return issues from the GRV's bins.
+            Dim cmdGRV As New SqlCommand("SELECT COUNT(*) FROM tblOrderDocPG WHERE strOrdPGDocID = @SQGRV", cn)
+            cmdGRV.Parameters.AddWithValue("@SQGRV", strFrom)
+            If CInt(cmdGRV.ExecuteScalar()) > 0 Then
+                For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
+                    flxPurchases(intRow, 54) = strFrom
+                Next
+            End If
             blnPosted = True
             LockDownAfterRecord()
             GetPaymentsDetails(DocNumber)
@@ -105,6 +116,8 @@ Partial Friend Class frmPurchases
                 oRow(14) = CDec(rdr("decLineTotExc")) + CDec(rdr("decLineTaxAmt"))
                 oRow(22) = CInt(rdr("intType"))
                 If HasField(rdr, "strBuyUnit") AndAlso Not IsDBNull(rdr("strBuyUnit")) Then oRow(7) = CStr(rdr("strBuyUnit"))
+                If HasField(rdr, "strStockUnit") AndAlso Not IsDBNull(rdr("strStockUnit")) Then oRow(9) = CStr(rdr("strStockUnit"))
+                If HasField(rdr, "decBuyToStock") AndAlso Not IsDBNull(rdr("decBuyToStock")) Then oRow(16) = CDec(rdr("decBuyToStock"))
                 If HasField(rdr, "decStockQtyRemain") Then oRow(18) = CDec(rdr("decStockQtyRemain"))
                 If HasField(rdr, "strTaxCode") AndAlso Not IsDBNull(rdr("strTaxCode")) Then oRow(12) = CStr(rdr("strTaxCode"))
             End While
@@ -193,7 +206,7 @@ Partial Friend Class frmPurchases
     End Sub
 
     ''' <summary>
-    ''' Posts a supplier invoice (or a return, its quantities and amounts reversed): its number,
+    ''' Posts a supplier invoice (or a return, its lines negative): its number,
     ''' the header and lines in tblInvoiceDocP/PDT, the stock in through clInvEntry, the journal
     ''' (stock or expense and input tax against the payables control account) through
     ''' clGLEntry.uCommit, the vendor's open item in tblVendTrans and its balance due.
@@ -250,8 +263,12 @@ Partial Friend Class frmPurchases
 
             For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
                 If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
-                Dim cmdLine As New SqlCommand("INSERT INTO tblInvoiceDocPDT (strPartNumber, strInvPDocID, strPartDesc, decStockQty, decLineTotExc, intLineNo, strCurrency, decBuyQty, intType, strLocation, decPriceEaExc, bitDiscountTax, decEaIncTax, decLineDiscAmt, decLineTaxAmt, decTotIncTax) VALUES (@SQPart, @SQDocNumber, @SQDesc, @SQStockQty, @SQTotExc, @SQLine, @SQCurrency, @SQBuyQty, @SQType, @SQLocation, @SQPriceExc, 0, @SQPrice, 0, @SQTax, @SQTotInc)", cn, trn)
+                Dim cmdLine As New SqlCommand("INSERT INTO tblInvoiceDocPDT (strPartNumber, strInvPDocID, strPartDesc, decStockQty, decLineTotExc, intLineNo, strCurrency, decBuyQty, intType, strLocation, decPriceEaExc, bitDiscountTax, decEaIncTax, decLineDiscAmt, decLineTaxAmt, decTotIncTax, strTaxCode, strBuyUnit, strStockUnit, decBuyToStock) VALUES (@SQPart, @SQDocNumber, @SQDesc, @SQStockQty, @SQTotExc, @SQLine, @SQCurrency, @SQBuyQty, @SQType, @SQLocation, @SQPriceExc, 0, @SQPrice, 0, @SQTax, @SQTotInc, @SQTaxCode, @SQBuyUnit, @SQStockUnit, @SQBuyToStock)", cn, trn)
                 cmdLine.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+                cmdLine.Parameters.AddWithValue("@SQTaxCode", CStr(flxPurchases(intRow, 12)))
+                cmdLine.Parameters.AddWithValue("@SQBuyUnit", CStr(flxPurchases(intRow, 7)))
+                cmdLine.Parameters.AddWithValue("@SQStockUnit", CStr(flxPurchases(intRow, 9)))
+                cmdLine.Parameters.AddWithValue("@SQBuyToStock", CDec(Val(flxPurchases(intRow, 16))))
                 AddLineParameters(cmdLine, intRow)
                 cmdLine.Parameters.AddWithValue("@SQTotInc", CDec(flxPurchases(intRow, 14)))
                 cmdLine.ExecuteNonQuery()
@@ -266,7 +283,7 @@ Partial Friend Class frmPurchases
                     cmdGRV.Parameters.AddWithValue("@SQStockQty", StockQty(intRow))
                     cmdGRV.ExecuteNonQuery()
                 Else
-                    objInv.Add(CStr(flxPurchases(intRow, 1)), CStr(flxPurchases(intRow, 3)), decSign * StockQty(intRow), intRow, True, decSign * decHomeExc, CDec(flxPurchases(intRow, 10)))
+                    objInv.Add(CStr(flxPurchases(intRow, 1)), CStr(flxPurchases(intRow, 3)), StockQty(intRow), intRow, True, decHomeExc, CDec(flxPurchases(intRow, 10)))
                 End If
 
                 Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, 15), clTaxLine)
@@ -466,6 +483,7 @@ Partial Friend Class frmPurchases
         txtVendNumber.ReadOnly = True
         btnRecord.Enabled = False
         btnAdjust.Enabled = True
+        btnCredit.Enabled = (TransactionType = PurchaseType.PurchaseInvoice)
     End Sub
 
 
@@ -487,6 +505,39 @@ Partial Friend Class frmPurchases
             blnRecordInProgress = False
             btnRecord.Tag = ""
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Return (toolbar) and Edit > Reverse Document, which no handler started: the posted supplier
+    ''' invoice on the form becomes its return (the next DN- number), each line's quantities,
+    ''' amount and tax turned negative (a return's total is below zero) and the bins it came into
+    ''' to be issued again (PrepareBinForAdjust), the form opened for recording as Adjust opens it.
+    ''' </summary>
+    Private Sub mnuEditCredit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEditCredit.Click, btnCredit.Click
+        If Not blnPosted OrElse TransactionType <> PurchaseType.PurchaseInvoice Then Exit Sub
+        Dim strInvoice As String = txtDocNumber.Text
+        blnConvertingPO = False : blnConvertingRQ = False : blnConvertingGV = False : blnMultiplePORQ = False : blnMultipleGRV = False
+        blnCreditBtnSelected = True
+        TransactionType = PurchaseType.PurchaseReturns
+        For intRow As Integer = 1 To flxPurchases.Rows.Count - 1
+            If Len(CStr(flxPurchases(intRow, 1))) = 0 Then Continue For
+            For Each intCol As Integer In {4, 8, 17, 13, 14}
+                flxPurchases(intRow, intCol) = -Math.Abs(CDec(Val(flxPurchases(intRow, intCol))))
+            Next
+            ReCalcuateTaxObject(intRow, 1, 12, 15, 14, 13)
+        Next
+        ' The lines of an invoice converted from a GRV leave the bins the GRV received them into.
+        Dim strGRV As String = If(flxPurchases.Rows.Count > 1, CStr(flxPurchases(1, 54)), "")
+        If Len(strGRV) > 0 Then PrepareBinForAdjust(strGRV, "GRV") Else PrepareBinForAdjust(strInvoice, "PI")
+        txtDocNumber.Text = GetNextDocNumber()
+        txtVendInvNo.Text = ""
+        txtVendInvNo.ReadOnly = False
+        blnPosted = False
+        flxPurchases.AllowEditing = True
+        btnRecord.Enabled = True
+        btnAdjust.Enabled = False
+        btnCredit.Enabled = False
+        CalcTotals()
     End Sub
 
     ''' <summary>

@@ -136,8 +136,8 @@ Namespace Forms
             Assert.Equal(strTotal & "|" & strTotal, Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'PI-000000001'"))
         End Sub
 
-        <Fact>
-        Public Sub OrderReceivedOnAGRVIsInvoicedFromThePanelAgainstTheGRVAccount()
+        ''' <summary>An order received on its GRV and invoiced from the AP panel; the company.</summary>
+        Private Function InvoiceAGRV() As String
             ' An open order for five widgets at 12.00; the goods received (GRV) account linked.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup.Concat({
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)",
@@ -178,12 +178,44 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
             Assert.Equal("PI-000000001", strInvoice)
+            Return strCompany
+        End Function
 
+        <Fact>
+        Public Sub OrderReceivedOnAGRVIsInvoicedFromThePanelAgainstTheGRVAccount()
+            Dim strCompany As String = InvoiceAGRV()
             ' Stock came in once, on the GRV; the GRV is cleared and its account back to nil; the vendor owes the total.
             Assert.Equal("5.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("1|0.0000", Scalar(strCompany, "SELECT CAST(CAST(G.bitCleared AS bit) AS varchar) + '|' + CAST(D.decBuyGRVQtyRemain AS varchar) FROM tblOrderDocPG G INNER JOIN tblOrderDocPGDT D ON D.strOrdPGDocID = G.strOrdPGDocID"))
             Assert.Equal("0.00", Scalar(strCompany, "SELECT CAST(SUM(decDebits - decCredits) AS decimal(19,2)) FROM tblJournalEnt WHERE intGLNumber = '2150'"))
             Assert.Equal(Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDocP"), Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
+        End Sub
+
+        <Fact>
+        Public Sub PostedInvoiceIsReturnedOutOfStockOffTheVendorsBalance()
+            Dim strCompany As String = InvoiceAGRV()
+            Scalar(strCompany, "UPDATE tblInvLoc SET bitVendReturn = 1")
+            SignIn()
+            ' The posted invoice reopened by its number, then Return and Record.
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Using pi As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice, False)
+                    DialogPlay.Play(Sub()
+                                        pi.Show()
+                                        pi.LoadPI("PI-000000001")
+                                    End Sub, Function(dlg) False)
+                    DialogPlay.Play(Sub() pi.btnCredit.PerformClick(), Function(dlg) False)
+                    pi.txtVendInvNo.Text = "ACME-8R"
+                    pi.cboPayment.SelectedItem = "Account"
+                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal("DN-000000001", pi.txtDocNumber.Text)
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' The widgets went out, the vendor owes nothing, the return's journal balances with the payables account debited.
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
+            Assert.Equal("69.0000|69.0000", Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'DN-000000001'"))
         End Sub
 
     End Class

@@ -4969,7 +4969,11 @@ CREATE TABLE [dbo].[tblInvoiceDocPDT] (
     [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
     [decLineDiscAmt] decimal(19,4) NULL DEFAULT 0,
     [decLineTaxAmt] decimal(19,4) NULL DEFAULT 0,
-    [decTotIncTax] decimal(19,4) NULL DEFAULT 0
+    [decTotIncTax] decimal(19,4) NULL DEFAULT 0,
+    [strTaxCode] nvarchar(100) NULL,
+    [strBuyUnit] nvarchar(100) NULL,
+    [strStockUnit] nvarchar(100) NULL,
+    [decBuyToStock] decimal(19,4) NULL DEFAULT 0
 )
 GO
 
@@ -14338,7 +14342,8 @@ CREATE PROCEDURE [dbo].[prOrderDocPGDTBin_List]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT d.[lngId], d.[strOrdPGDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    SELECT d.[lngId], d.[strOrdPGDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty],
+        (SELECT TOP 1 l.[strPartNumber] FROM [dbo].[tblOrderDocPGDT] l WHERE l.[strOrdPGDocID] = d.[strOrdPGDocID] AND l.[intLineNo] = d.[intLineNo]) AS [strPartNum]
     FROM [dbo].[tblOrderDocPGDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
     WHERE d.[strOrdPGDocID] = @SQstrOrdPGDocID
     ORDER BY d.[intLineNo], b.[strBinCode];
