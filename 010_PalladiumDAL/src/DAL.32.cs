@@ -444,6 +444,7 @@ namespace Palladium.DAL
                                 invDocDTBin.lngBinId = Convert.ToInt64(dataReader.GetValue(dataReader.GetOrdinal("lngBinId")).ToString());
                                 invDocDTBin.strBinCode = Convert.ToString(dataReader.GetValue(dataReader.GetOrdinal("strBinCode")));
                                 invDocDTBin.decQty = Convert.ToDecimal(dataReader.GetValue(dataReader.GetOrdinal("decQty")).ToString());
+                                invDocDTBin.strPartNumber = Convert.ToString(dataReader.GetValue(dataReader.GetOrdinal("strPartNumber")));
                                 lstInvDocDTBin.Add(invDocDTBin);
                             }
                         }

@@ -343,6 +343,8 @@ Partial Friend Class frmPurchases
                         binExt.strLocName = flxPurchases.Item(rw, 3)
                         binExt.strBinCode = singleBin.strBinCode
                         binExt.lngBinId = singleBin.lngBinId
+                        ' An invoice's own bin rows are the bins its stock went into.
+                        binExt.bitStockingBin = (strConverFrom <> "GRV")
                         If TransactionType = PurchaseType.PurchaseReturns Then
                             ' Returns store negated quantities, matching the issue path.
                             binExt.decIssueQty = singleBin.decQty * -1

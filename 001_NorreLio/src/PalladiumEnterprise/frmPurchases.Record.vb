@@ -284,6 +284,15 @@ Partial Friend Class frmPurchases
                     cmdGRV.ExecuteNonQuery()
                 Else
                     objInv.Add(CStr(flxPurchases(intRow, 1)), CStr(flxPurchases(intRow, 3)), StockQty(intRow), intRow, True, decHomeExc, CDec(flxPurchases(intRow, 10)))
+                    ' The bins the line's stock goes into (its receiving bin), kept with the invoice so a return issues them again.
+                    For Each binRow In listInvBinExtRowId.Where(Function(x) x.intRowId = CInt(flxPurchases(intRow, 60)) AndAlso x.strPartNumber = CStr(flxPurchases(intRow, 1)))
+                        Dim cmdBin As New SqlCommand("INSERT INTO tblInvoiceDocPDTBin (strInvPDocID, intLineNo, lngBinId, decQty) VALUES (@SQDocNumber, @SQLine, @SQBin, @SQQty)", cn, trn)
+                        cmdBin.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+                        cmdBin.Parameters.AddWithValue("@SQLine", intRow)
+                        cmdBin.Parameters.AddWithValue("@SQBin", binRow.lngBinId)
+                        cmdBin.Parameters.AddWithValue("@SQQty", Math.Abs(binRow.decIssueQty))
+                        cmdBin.ExecuteNonQuery()
+                    Next
                 End If
 
                 Dim oTax As clTaxLine = TryCast(flxPurchases(intRow, 15), clTaxLine)

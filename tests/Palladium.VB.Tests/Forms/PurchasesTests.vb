@@ -79,8 +79,8 @@ Namespace Forms
             Assert.Equal("Acme Supplies", po.txtVendNumber.Text)
         End Sub
 
-        <Fact>
-        Public Sub OrderForAcmeIsInvoicedIntoStockTheVendorsBalanceAndTheLedger()
+        ''' <summary>An order for five widgets recorded, then converted to its posted supplier invoice; the company.</summary>
+        Private Function InvoiceAnOrder() As String
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup)
             SignIn()
 
@@ -120,7 +120,17 @@ Namespace Forms
                     strInvoice = pi.txtDocNumber.Text
                 End Using
                 Assert.Equal("PI-000000001", strInvoice)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Return strCompany
+        End Function
 
+        <Fact>
+        Public Sub OrderForAcmeIsInvoicedIntoStockTheVendorsBalanceAndTheLedger()
+            Dim strCompany As String = InvoiceAnOrder()
+            Dim strInvoice As String = "PI-000000001"
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
                 ' Reloaded by its number as the purchase history opens it.
                 Using pi As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice, False)
                     DialogPlay.Play(Sub()
@@ -194,6 +204,31 @@ Namespace Forms
             Assert.Equal("1|0.0000", Scalar(strCompany, "SELECT CAST(CAST(G.bitCleared AS bit) AS varchar) + '|' + CAST(D.decBuyGRVQtyRemain AS varchar) FROM tblOrderDocPG G INNER JOIN tblOrderDocPGDT D ON D.strOrdPGDocID = G.strOrdPGDocID"))
             Assert.Equal("0.00", Scalar(strCompany, "SELECT CAST(SUM(decDebits - decCredits) AS decimal(19,2)) FROM tblJournalEnt WHERE intGLNumber = '2150'"))
             Assert.Equal(Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDocP"), Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
+        End Sub
+
+        <Fact>
+        Public Sub InvoiceFromAnOrderIsReturnedOutOfStockOffTheVendorsBalance()
+            Dim strCompany As String = InvoiceAnOrder()
+            Scalar(strCompany, "UPDATE tblInvLoc SET bitVendReturn = 1")
+            SignIn()
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Using pi As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice, False)
+                    DialogPlay.Play(Sub()
+                                        pi.Show()
+                                        pi.LoadPI("PI-000000001")
+                                    End Sub, Function(dlg) False)
+                    DialogPlay.Play(Sub() pi.btnCredit.PerformClick(), Function(dlg) False)
+                    pi.txtVendInvNo.Text = "ACME-7R"
+                    pi.cboPayment.SelectedItem = "Account"
+                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal("DN-000000001", pi.txtDocNumber.Text)
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' The widgets went out of the bin they came into and the vendor owes nothing.
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("0.0000", Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
         End Sub
 
         <Fact>

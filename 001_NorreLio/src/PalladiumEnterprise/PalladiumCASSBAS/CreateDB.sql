@@ -14226,7 +14226,8 @@ CREATE PROCEDURE [dbo].[prInvoiceDocPDTBin_List]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT d.[lngId], d.[strInvPDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty]
+    SELECT d.[lngId], d.[strInvPDocID], d.[intLineNo], d.[lngBinId], b.[strBinCode], ISNULL(d.[decQty], 0) AS [decQty],
+        (SELECT TOP 1 l.[strPartNumber] FROM [dbo].[tblInvoiceDocPDT] l WHERE l.[strInvPDocID] = d.[strInvPDocID] AND l.[intLineNo] = d.[intLineNo]) AS [strPartNumber]
     FROM [dbo].[tblInvoiceDocPDTBin] d LEFT JOIN [dbo].[tblInvLocBin] b ON b.[lngId] = d.[lngBinId]
     WHERE d.[strInvPDocID] = @SQstrInvPDocID
     ORDER BY d.[intLineNo], b.[strBinCode];
