@@ -394,6 +394,8 @@ Partial Public Class frmSales
             cmdHead.Parameters.AddWithValue("@SQDocNumber", DocNumber)
             Using drHead As SqlClient.SqlDataReader = cmdHead.ExecuteReader()
                 If Not drHead.Read() Then Throw New InvalidUserOperationException("Document " & DocNumber & " was not found.")
+                ' A freehand quote's header (tblOrderDocQ) holds no reason code, bookmark or dated fields.
+                Dim HeadField As Func(Of String, Object) = Function(strName As String) If(Enumerable.Range(0, drHead.FieldCount).Any(Function(i) String.Equals(drHead.GetName(i), strName, StringComparison.OrdinalIgnoreCase)), drHead(strName), DBNull.Value)
                 blnFX = CBool(If(IsDBNull(drHead("bitIsForeign")), False, drHead("bitIsForeign")))
                 ResetDateCombo()
                 txtDocNumber.Text = CStr(drHead(strKey))
@@ -416,12 +418,12 @@ Partial Public Class frmSales
                 For i As Integer = 0 To 11
                     cboFields(i).SelectedIndex = cboFields(i).FindStringExact(NullText(drHead("strField" & (i + 1))))
                 Next
-                If Not IsDBNull(drHead("dteField13")) Then dtpField13.Value = CDate(drHead("dteField13"))
-                If Not IsDBNull(drHead("dteField14")) Then dtpField14.Value = CDate(drHead("dteField14"))
+                If Not IsDBNull(HeadField("dteField13")) Then dtpField13.Value = CDate(HeadField("dteField13"))
+                If Not IsDBNull(HeadField("dteField14")) Then dtpField14.Value = CDate(HeadField("dteField14"))
                 nudDiscountPerc.Value = NullAmount(drHead("decDiscPerc"))
                 nudDiscount.Value = NullAmount(drHead(If(blnFX, "decDiscAmtF", "decDiscAmt")))
-                If Not IsDBNull(drHead("strCNReasonCode")) Then cboCNReason.SelectedIndex = cboCNReason.FindString(CStr(drHead("strCNReasonCode")))
-                chkBookmark.Checked = CBool(If(IsDBNull(drHead("bitBookmark")), False, drHead("bitBookmark")))
+                If Not IsDBNull(HeadField("strCNReasonCode")) Then cboCNReason.SelectedIndex = cboCNReason.FindString(CStr(HeadField("strCNReasonCode")))
+                chkBookmark.Checked = CBool(If(IsDBNull(HeadField("bitBookmark")), False, HeadField("bitBookmark")))
                 nudSubTotal.Value = NullAmount(drHead(If(blnFX, "decSubTotalF", "decSubTotal")))
                 nudVAT.Value = NullAmount(drHead(If(blnFX, "decVATF", "decVAT")))
                 nudTotal.Value = NullAmount(drHead(If(blnFX, "decTotalF", "decTotal")))
@@ -477,6 +479,15 @@ Partial Public Class frmSales
                 Dim cmdInv As New SqlClient.SqlCommand("SELECT decSellFromStock FROM tblInv WHERE strPartNumber = @SQPart", cn)
                 cmdInv.Parameters.AddWithValue("@SQPart", CStr(flxSales(r, COL_PARTNO)))
                 flxSales(r, decSellFromStockCol) = NullAmount(cmdInv.ExecuteScalar())
+                If blnSalesFreehandQuotes Then
+                    ' A freehand quote's lines keep no item type, stock unit or stock quantity: the item's,
+                    ' as a line entered for it takes them (a stock item's quantity in stock units).
+                    cmdInv.CommandText = "SELECT intType, strSellStockUnit FROM tblInv WHERE strPartNumber = @SQPart"
+                    Using drInv As SqlClient.SqlDataReader = cmdInv.ExecuteReader()
+                        If drInv.Read() Then flxSales(r, COL_TYPE) = CInt(drInv(0)) : flxSales(r, COL_UNIT_BACKUP) = NullText(drInv(1))
+                    End Using
+                    flxSales(r, COL_DOC_QTY) = If(CInt(flxSales(r, COL_TYPE)) = 1, Math.Round(CDec(flxSales(r, COL_QTY)) * CDec(flxSales(r, decSellFromStockCol)), 4), flxSales(r, COL_QTY))
+                End If
                 If oTaxCodes.TaxNotSetup OrElse Len(CStr(flxSales(r, COL_TAX_CODE))) = 0 Then Continue For
                 Dim oExemptions As New clTaxExemptions
                 Dim cmdEx As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
@@ -504,6 +515,24 @@ Partial Public Class frmSales
             End Try
         End Try
         If Not blnLoaded Then ClearForm(True)
+        ' A freehand quote's copy is opened for editing as Adjust opens a recorded document (its
+        ' freehand branches: no approver, the session's date) and records as a new document.
+        If blnLoaded AndAlso blnSalesFreehandQuotes Then
+            mnuEditAdjust_Click(Nothing, EventArgs.Empty)
+            blnAdjusting = False
+            blnAdjustingInv = False
+            txtDocNumber.Text = GetNextDocNumber(0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Takes a freehand quote (frmSalesQuote's Transfer AR: tblOrderDocQ and its lines) onto this
+    ''' form as a new document of the form's type, as LoadDocument shows a recorded one.
+    ''' </summary>
+    Friend Sub LoadFreehandQuoteForConversion(ByVal DocNumber As String)
+        blnSalesFreehandQuotes = True
+        strSalesFQDocNumber = DocNumber
+        LoadRecordedDocument(DocNumber, "tblOrderDocQ", "tblOrderDocQDT", "strOrdDocID")
     End Sub
 
     Private Shared Function NullText(ByVal Value As Object) As String

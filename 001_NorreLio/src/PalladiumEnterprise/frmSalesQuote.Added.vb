@@ -558,5 +558,29 @@ Partial Public Class frmSalesQuote
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Transfer AR: the recorded quote is taken onto a new sales quote, order or invoice of the
+    ''' sales form, for its customer (frmSales' freehand conversion), which the user then records.
+    ''' </summary>
+    Private Sub TransferAR(ByVal TransType As frmSales.SalesType)
+        Dim frm As New frmSales(TransType, False, False, False, "", "")
+        frm.Show()
+        frm.txtCustNumber.Text = txtCustNumber.Text
+        frm.SetCustomer(False)
+        frm.LoadFreehandQuoteForConversion(txtDocNumber.Text)
+    End Sub
+
+    Private Sub mnuSalesQuote_Click(sender As Object, e As EventArgs) Handles mnuSalesQuote.Click, mnuFileTransferSQ.Click
+        TransferAR(frmSales.SalesType.Quote)
+    End Sub
+
+    Private Sub mnuSalesOrder_Click(sender As Object, e As EventArgs) Handles mnuSalesOrder.Click, mnuFileTransferSO.Click
+        TransferAR(frmSales.SalesType.SalesOrder)
+    End Sub
+
+    Private Sub mnuSalesInvoice_Click(sender As Object, e As EventArgs) Handles mnuSalesInvoice.Click, mnuFileTransferSI.Click
+        TransferAR(frmSales.SalesType.Invoice)
+    End Sub
+
 End Class
 End Namespace

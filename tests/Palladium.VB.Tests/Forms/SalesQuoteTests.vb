@@ -31,8 +31,8 @@ Namespace Forms
             End Using
         End Function
 
-        <Fact>
-        Public Sub QuoteForBlueBayIsRecordedAndReloadedByItsNumber()
+        ''' <summary>The sample company with ten widgets in the main store; the session as the quote tests run it.</summary>
+        Private Function QuoteCompany() As String
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', '', 10, 0, 10, 0, 100, 0, 1)")
@@ -45,6 +45,25 @@ Namespace Forms
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
+            Return strCompany
+        End Function
+
+        ''' <summary>What the customer picker's OK leads to; three widgets at 20.00, standard rate; then Record.</summary>
+        Private Shared Sub RecordQuote(ByVal frm As frmSalesQuote)
+            frm.txtCustNumber.Text = "Blue Bay Traders"
+            frm.SetCustomer(False)
+            ' The customer has no delivery locations: the ship-to is typed.
+            frm.txtShipTo.Text = "12 Harbour Street, Durban"
+            Edit(frm.flxSales, 1, 1, "WIDGET")
+            Edit(frm.flxSales, 1, 4, "3")
+            Edit(frm.flxSales, 1, 8, "20")
+            Edit(frm.flxSales, 1, 10, "S")
+            frm.btnRecord.PerformClick()
+        End Sub
+
+        <Fact>
+        Public Sub QuoteForBlueBayIsRecordedAndReloadedByItsNumber()
+            Dim strCompany As String = QuoteCompany()
             Dim strNew As String = Nothing, strQuote As String = Nothing, strReloaded As String = Nothing, blnAsked As Boolean
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -54,16 +73,7 @@ Namespace Forms
                                     End Using
                                     Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
                                         strNew = frm.txtDocNumber.Text
-                                        ' What the customer picker's OK leads to; three widgets at 20.00, standard rate.
-                                        frm.txtCustNumber.Text = "Blue Bay Traders"
-                                        frm.SetCustomer(False)
-                                        ' The customer has no delivery locations: the ship-to is typed.
-                                        frm.txtShipTo.Text = "12 Harbour Street, Durban"
-                                        Edit(frm.flxSales, 1, 1, "WIDGET")
-                                        Edit(frm.flxSales, 1, 4, "3")
-                                        Edit(frm.flxSales, 1, 8, "20")
-                                        Edit(frm.flxSales, 1, 10, "S")
-                                        frm.btnRecord.PerformClick()
+                                        RecordQuote(frm)
                                         strQuote = frm.txtDocNumber.Text
                                     End Using
                                     ' Reloaded by its number, as the open-quotes report's link opens it.
@@ -89,6 +99,48 @@ Namespace Forms
             ' 3 × 20.00 + 15 % tax; a quote posts nothing: stock stays.
             Assert.Equal("Blue Bay Traders|WIDGET|3|69.00", strReloaded)
             Assert.Equal("10.0000", Scalar(strCompany, "SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+        End Sub
+
+        <Fact>
+        Public Sub QuoteTransferredOntoASalesOrderIsRecorded()
+            Dim strCompany As String = QuoteCompany()
+            ' The sales order form's ERP check reads the last synchronisation time (NULL on the sample company).
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'", cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim strOrder As String = Nothing, strTransferred As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Quotes").Tag))
+                                    End Using
+                                    Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                                        RecordQuote(frm)
+                                        ' Transfer AR's Sales Order: the quote comes onto a new sales order.
+                                        frm.mnuSalesOrder.PerformClick()
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        strTransferred = frm.lblDocType.Text & "|" & frm.txtCustNumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0") & "|" & frm.nudTotal.Value.ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+                                        frm.btnRecord.PerformClick()
+                                        strOrder = frm.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "Sales Person is Blank. Do you want to continue?" and, on the order, to
+                                    ' "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("SALES ORDER|Blue Bay Traders|WIDGET|3|69.00", strTransferred)
+            ' Recorded as the company's first sales order, with the quote's line open on it.
+            Assert.Equal("SO-000000001", strOrder)
+            Assert.Equal("69.00", Scalar(strCompany, "SELECT CAST(decTotal AS decimal(19,2)) FROM tblOrderDoc WHERE strOrdDocID = 'SO-000000001'"))
+            Assert.Equal("3.0000", Scalar(strCompany, "SELECT decStockQtyRemain FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001' AND strPartNumber = 'WIDGET'"))
         End Sub
 
     End Class
