@@ -151,14 +151,14 @@ Namespace Forms
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
-                                    ' A sales order, as the pending sales orders report opens one; two widgets at 20.00.
+                                    ' A sales order, as the pending sales orders report opens one; two widgets at
+                                    ' their regular price (20.00, the sample company's dated regular list).
                                     Using frm As New frmSales(frmSales.SalesType.SalesOrder, False, False, False, "", "")
                                         frm.Show()
                                         frm.txtCustNumber.Text = "Blue Bay Traders"
                                         frm.SetCustomer(False)
                                         Edit(frm.flxSales, 1, 1, "WIDGET")
                                         Edit(frm.flxSales, 1, 4, "2")
-                                        Edit(frm.flxSales, 1, 8, "20")
                                         Edit(frm.flxSales, 1, 11, "S")
                                         frm.btnRecord.PerformClick()
                                         strOrder = frm.txtDocNumber.Text

@@ -550,9 +550,11 @@ INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, in
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('GADGET', 'Acme Supplies', 'AC-G1', 'Gadget', 0, 25, 1);
 -- The items' texts the sales lines read (blank, as the item form saves them), their default sale quantity and regular selling prices, their category's margin alert, and the customers on that price list with the settings the sales and receipts forms read.
 UPDATE tblInv SET strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strSellStockUnit = strStockUnit, strDimProCode = '', strExtendedDesc = '', strUnitOfMeasure = '', decDefSaleQty = 1;
-INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES (NEWID(), 'WIDGET', 'REGULAR', 20);
-INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES (NEWID(), 'GADGET', 'REGULAR', 45);
-INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES (NEWID(), 'INSTALL', 'REGULAR', 0);
+-- The regular list's first dated period (as the price list form starts one: from the earliest date to a year after the year end), which its item prices belong to.
+INSERT INTO tblPriceListsByDate (uidPriceBasedID, strPricelist, dteStartDate, dteFinishDate, bitInactive, dteLastUpdated) VALUES ('5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13', 'REGULAR', '1900-01-01', '2027-12-31', 0, GETDATE());
+INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13', 'WIDGET', 'REGULAR', 20);
+INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13', 'GADGET', 'REGULAR', 45);
+INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13', 'INSTALL', 'REGULAR', 0);
 UPDATE tblInvCat SET intAlertOnMinMarginPerc = 0;
 UPDATE tblCustomers SET strPricelist = 'REGULAR', strTerm = '30 Days', strVAT = '', strCellPhone = '', intDelMethod = 0, intPartialBackorders = 0, strMatrixType = '', strStreet2 = '', strSuburb = '', strProvince = '', strPostal = '', strCountry = 'South Africa', strTenderType = '', intNAPrintMethod = 0;
 GO
