@@ -568,9 +568,9 @@ Partial Public Class frmSales
 
             Dim cmdHead As New SqlClient.SqlCommand("INSERT INTO tblOrderDoc (strCustName, strOrdDocID, dteJournalDate, dteRequired, strReference, bitIsForeign, decTotal, strUserName, intDocType, bitCleared, decSubTotal, decTotalF, strCurrency, " &
                 "strSalesName, strTerm, intDept, decDiscPerc, strShipTo, intTransType, decVAT, decExchange, dteSystemDate, decVATF, strNotes, strAddInfo, strField1, strField2, strField3, strField4, strField5, strField6, " &
-                "strField7, strField8, strField9, strField10, strField11, strField12, dteField13, dteField14, bitBookmark, strCNReasonCode, strSoldTo, bitPrinted, bitEmailed, decSubTotalF, decDiscAmt, decDiscAmtF, bitIsRepair) " &
+                "strField7, strField8, strField9, strField10, strField11, strField12, dteField13, dteField14, bitBookmark, strCNReasonCode, strSoldTo, bitPrinted, bitEmailed, decSubTotalF, decDiscAmt, decDiscAmtF, bitIsRepair, strStoreNumber, strEDI) " &
                 "VALUES (@SQCust, @SQDoc, @SQDate, @SQReq, @SQRef, @SQForeign, @SQTotal, @SQUser, @SQType, 0, @SQSub, @SQTotalF, @SQCurrency, @SQSales, @SQTerm, @SQDept, @SQDiscPerc, @SQShipTo, @SQType, @SQVAT, @SQExchange, GETDATE(), @SQVATF, " &
-                "@SQNotes, @SQAddInfo, @SQF1, @SQF2, @SQF3, @SQF4, @SQF5, @SQF6, @SQF7, @SQF8, @SQF9, @SQF10, @SQF11, @SQF12, @SQF13, @SQF14, @SQBookmark, @SQCNReason, @SQSoldTo, 0, 0, @SQSubF, @SQDiscAmt, @SQDiscAmtF, @SQRepair)", cn, Trans)
+                "@SQNotes, @SQAddInfo, @SQF1, @SQF2, @SQF3, @SQF4, @SQF5, @SQF6, @SQF7, @SQF8, @SQF9, @SQF10, @SQF11, @SQF12, @SQF13, @SQF14, @SQBookmark, @SQCNReason, @SQSoldTo, 0, 0, @SQSubF, @SQDiscAmt, @SQDiscAmtF, @SQRepair, @SQStore, @SQEDI)", cn, Trans)
             With cmdHead.Parameters
                 .AddWithValue("@SQCust", txtCustNumber.Text)
                 .AddWithValue("@SQDoc", strDocNumber)
@@ -607,8 +607,22 @@ Partial Public Class frmSales
                 .AddWithValue("@SQDiscAmt", Math.Round(nudDiscount.Value * decRate, 2))
                 .AddWithValue("@SQDiscAmtF", If(blnIsForeign, nudDiscount.Value, 0D))
                 .AddWithValue("@SQRepair", chkRepair.Checked)
+                ' The delivery location (its number, as the loaders select it again) and the EDI partner an imported order came from.
+                .AddWithValue("@SQStore", If(cboDelLocations.SelectedValue, DBNull.Value))
+                .AddWithValue("@SQEDI", strEDI)
             End With
             cmdHead.ExecuteNonQuery()
+            ' An order imported from an EDI partner's file (frmSalesImportExport.ImportSOEdcon) is listed with its GLNs
+            ' among the partner's orders (ucSalesOrderEDI), once.
+            If Len(strEDI) > 0 Then
+                Dim cmdEDI As New SqlClient.SqlCommand("INSERT INTO tblSalesOrderEDIOrders (strCustomerGLN, strStoreGLN, blnUTrans, strOrdDocID, strEDI) SELECT @SQCustomerGLN, @SQStoreGLN, 0, @SQDoc, @SQEDI " &
+                    "WHERE NOT EXISTS (SELECT 1 FROM tblSalesOrderEDIOrders WHERE strOrdDocID = @SQDoc)", cn, Trans)
+                cmdEDI.Parameters.AddWithValue("@SQCustomerGLN", strCustomerGLN)
+                cmdEDI.Parameters.AddWithValue("@SQStoreGLN", strStoreGLN)
+                cmdEDI.Parameters.AddWithValue("@SQDoc", strDocNumber)
+                cmdEDI.Parameters.AddWithValue("@SQEDI", strEDI)
+                cmdEDI.ExecuteNonQuery()
+            End If
 
             Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, decPriceEaExc, decLineTotExc, decLineTaxAmt, decPriceEaInc, decLineTotInc, strTaxCode, " &
                 "strCurrency, bitIsForeign, decPriceEaExcF, decLineTotExcF, decLineTaxAmtF, decEaIncTaxF, decTotIncTaxF, strInvField1, strInvField2, strInvField3, strInvField4, strInvField5, strInvField6, " &

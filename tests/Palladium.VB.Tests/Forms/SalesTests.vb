@@ -33,16 +33,16 @@ Namespace Forms
         End Function
 
         ''' <summary>The sample company with ten widgets in stock and an on-account tender; the session as the invoice tests run it.</summary>
-        Private Function StockedCompany() As String
+        Friend Shared Function StockedCompany(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String) As String
             ' Ten widgets (cost 10) in the main store's bin (selling to customers) under a stock account set; a tender on account.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
                 "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
                 "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
                 "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)")
+                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)"}.Concat(strExtraSql).ToArray())
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -88,7 +88,7 @@ Namespace Forms
         <Fact>
         Public Sub InvoiceForBlueBayIsPostedToItsBalanceTheLedgerAndStock()
             ' Blue Bay takes deliveries every day (its trading times), so its required date is not questioned.
-            Dim strCompany As String = StockedCompany()
+            Dim strCompany As String = StockedCompany(server)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("INSERT INTO tblCustomerTradingTimes (strCustName, strEnqType, strDay, bitEnabled, dteFromTime, dteToTime) VALUES (@Cust, 'DELIVERY', @Day, 1, '1900-01-01 08:00', '1900-01-01 17:00')", cn)
                 cn.Open()
                 cmd.Parameters.AddWithValue("@Cust", "Blue Bay Traders")
@@ -142,7 +142,7 @@ Namespace Forms
             ' Blue Bay, in the general category the document picker lists (the sample customers have
             ' none), gets its invoices from sales orders (its invoice workflow); the sales order form's
             ' ERP check reads the last synchronisation time (NULL on the sample company).
-            Dim strCompany As String = StockedCompany()
+            Dim strCompany As String = StockedCompany(server)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowSO = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'", cn)
                 cn.Open()
                 cmd.ExecuteNonQuery()
@@ -212,7 +212,7 @@ Namespace Forms
             ' The AR panel's Delivery Advice: an order for Blue Bay (in the category the picker lists,
             ' delivered on advices) picked on its Convert, recorded and reloaded by its number; the
             ' company links a delivery advice account.
-            Dim strCompany As String = StockedCompany()
+            Dim strCompany As String = StockedCompany(server)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowDA = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'; " &
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkDelAdvice, bitIsLinkedAccount) VALUES ('1250', 'Delivery Advice Accrual', 1, 1, 9, 'ZAR', 1, 1)", cn)
                 cn.Open()
@@ -271,7 +271,7 @@ Namespace Forms
 
         <Fact>
         Public Sub InvoiceCreditedIsReloadedAndTakesBackStockAndBalance()
-            Dim strCompany As String = StockedCompany()
+            Dim strCompany As String = StockedCompany(server)
             Dim strCredit As String = Nothing, strReloaded As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
