@@ -275,7 +275,8 @@ Partial Public Class frmWHReceiving
     ''' their GRV remaining quantities open for the supplier invoice) with their bins, the order's
     ''' remaining quantities reduced (the order cleared when none remain), the stock in through
     ''' clInvEntry and the journal (stock against the GRV accrual account) through
-    ''' clGLEntry.uCommit.
+    ''' clGLEntry.uCommit. An adjusted receipt keeps its number: its recorded version is reversed
+    ''' first in the same transaction (ReverseGRV).
     ''' </summary>
     Private Sub ProcessGRV()
         Dim trn As SqlTransaction = Nothing
@@ -285,9 +286,13 @@ Partial Public Class frmWHReceiving
             Dim bMCEnabled As Boolean = PL_MulticurrencyEnabled AndAlso Len(strVendCurrencyCode) > 0 AndAlso StrComp(strVendCurrencyCode, PL_HomeCurrencyCode) <> 0
             Dim strDocNumber As String = txtDocNumber.Text
 
-            Dim cmdLastID As New SqlCommand("UPDATE tblLastIDs SET lngGVNumber = @SQNumber", cn, trn)
-            cmdLastID.Parameters.AddWithValue("@SQNumber", lngNextGRNumber)
-            cmdLastID.ExecuteNonQuery()
+            If blnAdjusting Then
+                ReverseGRV(trn, bMCEnabled)
+            Else
+                Dim cmdLastID As New SqlCommand("UPDATE tblLastIDs SET lngGVNumber = @SQNumber", cn, trn)
+                cmdLastID.Parameters.AddWithValue("@SQNumber", lngNextGRNumber)
+                cmdLastID.ExecuteNonQuery()
+            End If
 
             Dim cmdHead As New SqlCommand("INSERT INTO tblOrderDocPG (strOrdPGDocID, strVendName, dteJournalDate, dteSystemDate, strUserName, strOrdPDocID, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decDiscPerc, bitCleared, strDelNoteNo) VALUES (@SQDocNumber, @SQVend, @SQDate, GETDATE(), @SQUser, @SQOrder, @SQRef, @SQTotal, @SQForeign, @SQTotalF, @SQCurrency, 0, 0, @SQDelNote)", cn, trn)
             With cmdHead.Parameters
@@ -401,6 +406,7 @@ Partial Public Class frmWHReceiving
 
             trn.Commit()
             blnPosted = True
+            blnAdjusting = False
             flxPurchases.AllowEditing = False
             btnRecord.Enabled = False
         Catch ex As Exception
@@ -411,6 +417,85 @@ Partial Public Class frmWHReceiving
             blnPosted = False
             ErrorDialog.Show(ex, Me, False)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' An adjusted receipt's recorded version taken back inside the transaction that records its
+    ''' new one, from its stored quantities, as RemoveDocument reverses a receipt: its stock out of
+    ''' its bins at its recorded amounts (on its original date), the journal against the GRV
+    ''' account reversed, its order's remaining quantities given back (the order open again); then
+    ''' its rows are deleted so ProcessGRV writes the new version under the same number.
+    ''' </summary>
+    Private Sub ReverseGRV(ByVal trn As SqlTransaction, ByVal bMCEnabled As Boolean)
+        Dim strDocNumber As String = txtDocNumber.Text
+        Dim dtLines As New DataTable
+        Dim cmdLines As New SqlCommand("SELECT intLineNo, strPartNumber, strLocation, decBuyQty, decStockQty, decLineTotExc, decTotIncTaxF - decLineTaxAmtF FROM tblOrderDocPGDT WHERE strOrdPGDocID = @SQDocNumber ORDER BY intLineNo", cn, trn)
+        cmdLines.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+        dtLines.Load(cmdLines.ExecuteReader())
+        Dim cInvEntry As New clInvEntry(trn, clInvEntry.InvEntryType.Purchases, dteAdjJournalDate, clInvEntry.eTIMSStockType.Adjustment)
+        Dim decSub As Decimal = 0, decSubF As Decimal = 0
+        For Each dr As DataRow In dtLines.Rows
+            Dim intLine As Integer = CInt(dr(0))
+            Dim decBuyQty As Decimal = CDec(dr(3)), decStockQty As Decimal = CDec(dr(4)), decAmount As Decimal = CDec(dr(5))
+            decSub += decAmount
+            decSubF += CDec(dr(6))
+            cInvEntry.Add(CStr(dr(1)), CStr(dr(2)), decStockQty * -1, intLine, True, decAmount * -1, If(decStockQty = 0, 0D, Math.Round(decAmount / decStockQty, 2)) * -1,
+                          0, False, 0, 0, False, 0, False, False, False, Nothing, False)
+            Dim cmdBins As New SqlCommand("SELECT lngBinId, decQty FROM tblOrderDocPGDTBin WHERE strOrdPGDocID = @SQDocNumber AND intLineNo = @SQLine", cn, trn)
+            cmdBins.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+            cmdBins.Parameters.AddWithValue("@SQLine", intLine)
+            Dim dtBins As New DataTable
+            dtBins.Load(cmdBins.ExecuteReader())
+            For Each drBin As DataRow In dtBins.Rows
+                cInvEntry.AddBinEntries(CStr(dr(1)), CStr(dr(2)), CDec(drBin(1)) * If(decBuyQty = 0, 1D, decStockQty / decBuyQty) * -1, intLine, CLng(drBin(0)), Nothing)
+            Next
+            If Len(txtPONumber.Text) > 0 Then
+                Dim cmdRemain As New SqlCommand("UPDATE tblOrderDocPDT SET decBuyQtyRemain = decBuyQtyRemain + @SQBuyQty, decStockQtyRemain = decStockQtyRemain + @SQStockQty WHERE strOrdPDocID = @SQOrder AND strPartNumber = @SQPart AND intLineNo = @SQLine", cn, trn)
+                cmdRemain.Parameters.AddWithValue("@SQOrder", txtPONumber.Text)
+                cmdRemain.Parameters.AddWithValue("@SQPart", CStr(dr(1)))
+                cmdRemain.Parameters.AddWithValue("@SQLine", intLine)
+                cmdRemain.Parameters.AddWithValue("@SQBuyQty", decBuyQty)
+                cmdRemain.Parameters.AddWithValue("@SQStockQty", decStockQty)
+                cmdRemain.ExecuteNonQuery()
+            End If
+        Next
+        If Len(txtPONumber.Text) > 0 Then
+            Dim cmdOpen As New SqlCommand("UPDATE tblOrderDocP SET bitCleared = 0 WHERE strOrdPDocID = @SQOrder", cn, trn)
+            cmdOpen.Parameters.AddWithValue("@SQOrder", txtPONumber.Text)
+            cmdOpen.ExecuteNonQuery()
+        End If
+
+        cInvEntry.uCommitJournal(False, False)
+        Dim oGLEntry As New clGLEntry(trn, dteAdjJournalDate, If(bMCEnabled, strVendCurrencyCode, PL_HomeCurrencyCode), If(bMCEnabled, decExchangeRate, 1D), False)
+        oGLEntry.CallingModule = clGLEntry.JournalModule.aecjm_VendorsAndPurchases
+        oGLEntry.BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Purchases
+        oGLEntry.BankReconType = clGLEntry.BankReconTransModuleTypes.Vendor
+        oGLEntry.CustVendGenInvID = txtVendNumber.Text
+        oGLEntry.EntryType = clGLEntry.JournalEntryType.aecjet_PurchaseInvoices
+        oGLEntry.PayType = clGLEntry.JournalEntryPayType.Unclassifed
+        oGLEntry.Comment = txtVendNumber.Text & ", Adjust Doc"
+        oGLEntry.Source = strDocNumber
+        For x As Integer = 0 To cInvEntry.EntriesCount - 1
+            oGLEntry.AddEntry(cInvEntry.Item(x).RevenueAccount, cInvEntry.Item(x).AmountRevenue, cInvEntry.Item(x).AmountRevenueIsCredit, strDocNumber, intDocumentDepartment)
+            oGLEntry.AddEntry(cInvEntry.Item(x).ExpenseAccount, cInvEntry.Item(x).AmountExp, cInvEntry.Item(x).AmountExpIsCredit, strDocNumber, intDocumentDepartment)
+            oGLEntry.AddEntry(cInvEntry.Item(x).VarianceAccount, cInvEntry.Item(x).AmountVariance, cInvEntry.Item(x).AmountVarianceIsCredit, strDocNumber, intDocumentDepartment)
+            If Not PL_NonIntegratedStock Then
+                oGLEntry.AddEntry(cInvEntry.Item(x).AssetAccount, cInvEntry.Item(x).AmountAsset, cInvEntry.Item(x).AmountAssetIsCredit, strDocNumber, intDocumentDepartment)
+            End If
+        Next
+        If decSub > 0 Then
+            oGLEntry.AddEntry(oGLEntry.LinkedAccounts.GRV, decSub, False, strDocNumber, intDocumentDepartment, If(bMCEnabled, decSubF, 0D))
+        ElseIf decSub < 0 Then
+            oGLEntry.AddEntry(oGLEntry.LinkedAccounts.GRV, decSub * -1, True, strDocNumber, intDocumentDepartment, If(bMCEnabled, decSubF * -1, 0D))
+        End If
+        oGLEntry.uCommit(False, False, False, 0)
+        cInvEntry.uCommitInvTrans(oGLEntry.RETURNTransJournalNumber, 1, strDocNumber, "Adjust Doc")
+
+        For Each strTable As String In {"tblOrderDocPG", "tblOrderDocPGDT", "tblOrderDocPGDTBin"}
+            Dim cmdDel As New SqlCommand("DELETE FROM " & strTable & " WHERE strOrdPGDocID = @SQDocNumber", cn, trn)
+            cmdDel.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+            cmdDel.ExecuteNonQuery()
+        Next
     End Sub
 
     ''' <summary>Record (toolbar and File menu): files the receipt once, as frmPurchases' Record does.</summary>
@@ -460,6 +545,35 @@ Partial Public Class frmWHReceiving
         If MessageBox.Show("Are you sure you wish to remove this document?" & vbCrLf & "Your user ID will be logged as part of this transaction." & vbCrLf & vbCrLf & mSystemVariables.PL_MessageDisplay,
                            Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
         RemoveDocument()
+    End Sub
+
+    ''' <summary>
+    ''' Adjust (toolbar and Edit menu), which nothing started: a recorded receipt that is neither
+    ''' removed nor converted to its supplier invoice opens for editing under its own number, its
+    ''' lines' bins as recorded, as the delivery advice's Adjust opens a recorded advice; Record
+    ''' then reverses its recorded version and records the new one (ProcessGRV, ReverseGRV).
+    ''' </summary>
+    Private Sub mnuEditAdjust_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdjust.Click, mnuEditAdjust.Click
+        If blnPosted = False Then Exit Sub
+        Try
+            If dtpDocDate.Value < dteEarliestAllowed Then Throw New InvalidUserOperationException("This transaction occurred in a closed or historical period and therefore cannot be adjusted.")
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cmdCheck As New SqlCommand("SELECT COUNT(*) FROM tblOrderDocPG WHERE strOrdPGDocID = @SQDocID AND (ISNULL(bitCleared,0) = 1 OR EXISTS (SELECT 1 FROM tblOrderDocPGDT WHERE strOrdPGDocID = @SQDocID AND (decBuyQty <> decBuyGRVQtyRemain OR decStockQty <> decStockGRVQtyRemain)))", cn)
+            cmdCheck.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
+            If CInt(cmdCheck.ExecuteScalar()) > 0 Then Throw New InvalidUserOperationException("The transaction you are trying to adjust has been partially or fully converted to an invoice document. No adjustments are allowed.")
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+            Exit Sub
+        End Try
+        For r As Integer = 1 To flxPurchases.Rows.Count - 1
+            If CInt(flxPurchases(r, GRVGrid.ItemType)) <> 5 Then getAllBinItems(CStr(flxPurchases(r, GRVGrid.PartNumber)), CStr(flxPurchases(r, GRVGrid.Location)), CInt(flxPurchases(r, GRVGrid.RowId)), txtDocNumber.Text)
+        Next
+        PrepareBinForAdjust()
+        dteAdjJournalDate = dtpDocDate.Value
+        blnPosted = False
+        blnAdjusting = True
+        flxPurchases.AllowEditing = True
+        btnRecord.Enabled = True
     End Sub
 
     Private Sub mnuFileClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuFileClose.Click

@@ -23,32 +23,7 @@ Namespace Forms
 
         <Fact>
         Public Sub PurchaseOrderIsReceivedIntoStock()
-            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
-                dir = dir.Parent
-            Loop
-            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
-            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)")
-            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
-            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 5, 100, 0)")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)")
-            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)")
-            batches.Add("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-000000001', 1, 'Acme Supplies', '2026-06-10', 'R-1', 69, 0, 0, 'ZAR', 1, 60, 9)")
-            batches.Add("INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')")
-            Dim strCompany As String = server.CreateCompany(batches.ToArray())
-            mSysVariables.PL_CurrentConnectionString = strCompany
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.cn = New SqlConnection(strCompany)
-            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .IsAdmin = True, .APReceiving = True}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
-            mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            Dim strCompany As String = MakeCompany()
 
             Dim lstErrors As New List(Of String)
             Dim strNumber As String = ""
@@ -89,6 +64,87 @@ Namespace Forms
                 Assert.Equal("1", value("SELECT CAST(lngGVNumber AS varchar) FROM tblLastIDs"))
             End Using
         End Sub
+
+        ''' <summary>A recorded receipt of 5 adjusted to 3 keeps its number: stock, order and ledger show 3 received.</summary>
+        <Fact>
+        Public Sub RecordedReceiptIsAdjustedToASmallerQuantity()
+            Dim strCompany As String = MakeCompany()
+            Dim lstErrors As New List(Of String)
+            Dim strNumber As String = ""
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Warehouse
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Receiving").Tag))
+                                End Using
+                                Using frm As frmWHReceiving = Application.OpenForms.OfType(Of frmWHReceiving)().Single()
+                                    frm.LoadPOForReceiving("PO-000000001")
+                                    frm.btnRecord.PerformClick()
+                                    ' The recorded receipt shown again, adjusted to 3 and recorded.
+                                    frm.btnNew.PerformClick()
+                                    frm.btnPrev.PerformClick()
+                                    frm.btnAdjust.PerformClick()
+                                    If frm.flxPurchases.StartEditing(1, 4) Then
+                                        frm.flxPurchases.Editor.Text = "3"
+                                        frm.flxPurchases.FinishEditing(False)
+                                    End If
+                                    frm.btnRecord.PerformClick()
+                                    strNumber = If(frm.btnRecord.Enabled, "", frm.txtDocNumber.Text)
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If dlg.GetType().Name.Contains("MessageBox") Then
+                                    ' The short receipt leaves the rest on back order.
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End If
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.Empty(lstErrors)
+            Assert.Equal("GR-000000001", strNumber)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                ' 10 + 3 in at 12.00 each; 2 of the order's 5 still to come, so it stays open.
+                Assert.Equal("13.0000|136.0000|13.0000", value("SELECT CAST(e.decOnHand AS varchar) + '|' + CAST(e.decValue AS varchar) + '|' + CAST(b.decOnHand AS varchar) FROM tblInvExt e JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber AND b.strLocName = e.strLocName WHERE e.strPartNumber = 'WIDGET' AND e.strLocName = 'MAIN'"))
+                Assert.Equal("2.0000|0", value("SELECT CAST(d.decBuyQtyRemain AS varchar) + '|' + CAST(CAST(h.bitCleared AS int) AS varchar) FROM tblOrderDocPDT d JOIN tblOrderDocP h ON h.strOrdPDocID = d.strOrdPDocID"))
+                Assert.Equal("1|3.0000|3.0000|3.0000|1", value("SELECT (SELECT CAST(COUNT(*) AS varchar) FROM tblOrderDocPG) + '|' + CAST(decBuyQty AS varchar) + '|' + CAST(decBuyGRVQtyRemain AS varchar) + '|' + (SELECT CAST(SUM(decQty) AS varchar) FROM tblOrderDocPGDTBin) + '|' + (SELECT CAST(lngGVNumber AS varchar) FROM tblLastIDs) FROM tblOrderDocPGDT WHERE strOrdPGDocID = 'GR-000000001'"))
+                Assert.Equal("36.00|-36.00", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '2150' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
+            End Using
+        End Sub
+
+        ''' <summary>The sample company with 10 widgets in MAIN (a receiving bin R1) and an order PO-000000001 for 5 more at 12.00.</summary>
+        Private Function MakeCompany() As String
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)")
+            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
+            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 5, 100, 0)")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)")
+            batches.Add("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-000000001', 1, 'Acme Supplies', '2026-06-10', 'R-1', 69, 0, 0, 'ZAR', 1, 60, 9)")
+            batches.Add("INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')")
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .IsAdmin = True, .APReceiving = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+            Return strCompany
+        End Function
 
     End Class
 
