@@ -149,6 +149,37 @@ namespace Palladium.Tests.Dal
             Assert.Equal("Customer one", pods.Single().strCustDesc);
         }
 
+        /// <summary>The POD import's save (winPODImportDocument's table, one row a document) files a proof only under an invoice of
+        /// the period, and the POD management report (winImportPODReport) then lists the documents with the columns it reads.</summary>
+        [Fact]
+        public void ImportedPODsShowInThePODManagementReport()
+        {
+            Run("INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('C1', 'Customer one');" +
+                "INSERT INTO tblCustomers (strCustName, strCustDesc) VALUES ('C2', 'Customer two');" +
+                "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName, dteJournalDate, decTotal) VALUES ('IN-1', 'C1', '2026-01-05', 115);" +
+                "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName, dteJournalDate, decTotal) VALUES ('IN-2', 'C2', '2026-01-06', 57.5);" +
+                "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName, dteJournalDate, decTotal, bitNoPODRequired) VALUES ('IN-3', 'C1', '2026-01-07', 10, 1);" +
+                "INSERT INTO tblInvoiceDoc (strInvDocID, strCustName, dteJournalDate, decTotal) VALUES ('IN-9', 'C1', '2026-03-01', 5);" +
+                "INSERT INTO tblOrderDocDA (strOrdDADocID, strCustName, dteJournalDate, decTotal, bitCleared) VALUES ('DA-1', 'C1', '2026-01-08', 20, 0)");
+            // The columns winPODImportDocument's GetInvImgTable sends, in its order.
+            var pods = new DataTable();
+            foreach (var c in new[] { ("lngDocumentID", typeof(long)), ("strDocumentNumber", typeof(string)), ("strFileName", typeof(string)), ("strDescription", typeof(string)),
+                ("strExtension", typeof(string)), ("varFile", typeof(byte[])), ("dteModified", typeof(DateTime)), ("strType", typeof(string)), ("intSize", typeof(long)),
+                ("strUserName", typeof(string)), ("bitEnc", typeof(bool)), ("intAttachOn", typeof(int)) })
+                pods.Columns.Add(c.Item1, c.Item2);
+            pods.Rows.Add(0L, "IN-1", @"C:\pods\IN-1.pdf", "Customer one", ".pdf", new byte[] { 1, 2 }, new DateTime(2026, 1, 20), "POD", 2L, "ann", false, 0);
+            pods.Rows.Add(0L, "IN-9", @"C:\pods\IN-9.pdf", "Customer one", ".pdf", new byte[] { 3 }, new DateTime(2026, 1, 20), "POD", 1L, "ann", false, 0);
+
+            _dal.InvoiceDoc_Save(pods, new DateTime(2026, 1, 1), new DateTime(2026, 1, 31));
+
+            Assert.Equal("IN-1|POD", Scalar("SELECT strDocumentNumber + '|' + strType FROM tblDocuments"));
+            var all = _dal.RptPODManagement("", 0, new DateTime(2026, 1, 1), new DateTime(2026, 1, 31)).Rows.Cast<DataRow>()
+                .Select(r => string.Join("|", r["DocumentType"], r["strInvDADoc"], r["strCustDesc"], r["PODReceived"], Convert.ToDecimal(r["Amount"]).ToString("0.00")));
+            Assert.Equal(new[] { "Invoice|IN-1|Customer one|Yes|115.00", "Invoice|IN-2|Customer two|No|57.50", "Invoice|IN-3|Customer one|No|10.00", "Delivery Advice|DA-1|Customer one|No|20.00" }, all);
+            // Outstanding for the chosen customers: needing a POD and none in yet.
+            Assert.Equal(new[] { "IN-2", "DA-1" }, _dal.RptPODManagement("C1,C2", 3, new DateTime(2026, 1, 1), new DateTime(2026, 1, 31)).Rows.Cast<DataRow>().Select(r => (string)r["strInvDADoc"]));
+        }
+
         [Fact]
         public void LabelPrintingPagesTheItemsAndCountsThemAll()
         {

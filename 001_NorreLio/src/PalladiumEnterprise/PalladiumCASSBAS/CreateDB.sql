@@ -19248,26 +19248,45 @@ BEGIN
 END
 GO
 
--- Proof-of-delivery management: the invoices of the period (of one customer or all) with how many
--- POD documents each has; @SQOptionIndex 0 all, 1 those with a POD, 2 those still without one.
+-- Proof-of-delivery management (winImportPODReport, which reads these columns by name): the
+-- invoices, and the delivery advices not yet invoiced, of the period and of the chosen customers
+-- (@SQCustName, a comma list; empty for all), each with its delivery advice, whether its POD came
+-- in (tblDocuments of type POD under its number) and the document its amount opens (strInvDADoc).
+-- @SQOptionIndex as the report's options: 0 all, 1 delivery advices, 2 invoices needing no POD,
+-- 3 outstanding (needing a POD, none yet), 4 invoices needing a POD.
 CREATE PROCEDURE [dbo].[SPRptPODManagement]
-    @SQCustName nvarchar(255) = NULL,
+    @SQCustName nvarchar(max) = NULL,
     @SQOptionIndex int = 0,
     @SQStartDate datetime,
     @SQFinishDate datetime
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT i.[strInvDocID], i.[dteJournalDate], i.[strCustName], c.[strCustDesc], i.[strReference], CAST(ISNULL(i.[decTotal], 0) AS decimal(19,4)) AS [decTotal],
-        CAST((SELECT COUNT(*) FROM [dbo].[tblDocuments] d WHERE d.[strDocumentNumber] = i.[strInvDocID]) AS int) AS [intPODs]
-    FROM [dbo].[tblInvoiceDoc] i
-    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
-    WHERE i.[dteJournalDate] >= @SQStartDate AND i.[dteJournalDate] < DATEADD(day, 1, @SQFinishDate) AND ISNULL(i.[bitNoPODRequired], 0) = 0
-      AND (ISNULL(@SQCustName, '') = '' OR i.[strCustName] = @SQCustName)
+    SELECT r.[DocumentType], r.[dteJournalDate], r.[strInvDocID], r.[strDeliveryAdvice], r.[strCustName], r.[strCustDesc], r.[PODReceived], r.[Amount], r.[strInvDADoc]
+    FROM (
+        SELECT 'Invoice' AS [DocumentType], i.[dteJournalDate], i.[strInvDocID],
+            ISNULL((SELECT MAX(d.[strOrdDADocID]) FROM [dbo].[tblInvoiceDocDT] d WHERE d.[strInvDocID] = i.[strInvDocID]), '') AS [strDeliveryAdvice],
+            i.[strCustName], ISNULL(c.[strCustDesc], '') AS [strCustDesc],
+            CASE WHEN EXISTS (SELECT 1 FROM [dbo].[tblDocuments] p WHERE p.[strDocumentNumber] = i.[strInvDocID] AND p.[strType] = 'POD') THEN 'Yes' ELSE 'No' END AS [PODReceived],
+            CAST(ISNULL(i.[decTotal], 0) AS decimal(19,4)) AS [Amount], i.[strInvDocID] AS [strInvDADoc], CAST(ISNULL(i.[bitNoPODRequired], 0) AS int) AS [intNoPOD]
+        FROM [dbo].[tblInvoiceDoc] i
+        LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
+        UNION ALL
+        SELECT 'Delivery Advice', a.[dteJournalDate], '', a.[strOrdDADocID], a.[strCustName], ISNULL(c.[strCustDesc], ''),
+            CASE WHEN EXISTS (SELECT 1 FROM [dbo].[tblDocuments] p WHERE p.[strDocumentNumber] = a.[strOrdDADocID] AND p.[strType] = 'POD') THEN 'Yes' ELSE 'No' END,
+            CAST(ISNULL(a.[decTotal], 0) AS decimal(19,4)), a.[strOrdDADocID], 0
+        FROM [dbo].[tblOrderDocDA] a
+        LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = a.[strCustName]
+        WHERE ISNULL(a.[bitCleared], 0) = 0
+    ) r
+    WHERE r.[dteJournalDate] >= @SQStartDate AND r.[dteJournalDate] < DATEADD(day, 1, @SQFinishDate)
+      AND (ISNULL(@SQCustName, '') = '' OR r.[strCustName] IN (SELECT [Value] FROM [dbo].[fnSplitStringAsTable](@SQCustName, ',')))
       AND (ISNULL(@SQOptionIndex, 0) = 0
-           OR (@SQOptionIndex = 1 AND EXISTS (SELECT 1 FROM [dbo].[tblDocuments] d WHERE d.[strDocumentNumber] = i.[strInvDocID]))
-           OR (@SQOptionIndex = 2 AND NOT EXISTS (SELECT 1 FROM [dbo].[tblDocuments] d WHERE d.[strDocumentNumber] = i.[strInvDocID])))
-    ORDER BY i.[dteJournalDate], i.[strInvDocID];
+           OR (@SQOptionIndex = 1 AND r.[DocumentType] = 'Delivery Advice')
+           OR (@SQOptionIndex = 2 AND r.[intNoPOD] = 1)
+           OR (@SQOptionIndex = 3 AND r.[intNoPOD] = 0 AND r.[PODReceived] = 'No')
+           OR (@SQOptionIndex = 4 AND r.[DocumentType] = 'Invoice' AND r.[intNoPOD] = 0))
+    ORDER BY r.[dteJournalDate], r.[strInvDADoc];
 END
 GO
 
