@@ -115,13 +115,13 @@ namespace Palladium.BusinessService.AccountsReceivable
             db.Execute("DELETE FROM tblOrderDocDT WHERE strOrdDocID = @SQDoc", key);
             db.Execute("DELETE FROM tblOrderDoc WHERE strOrdDocID = @SQDoc", key);
             db.Execute("INSERT INTO tblOrderDoc (strOrdDocID, strCustName, dteJournalDate, dteRequired, dteSystemDate, strReference, strUserName, intDocType, bitIsLayby, bitCleared, decSubTotal, decVAT, decTotal, decDiscPerc, decDiscAmt, " +
-                "strCurrency, bitIsForeign, decExchange, strSalesName, strTerm, strSoldTo, strShipTo, strNotes, strAddInfo, strStatusTypeCode, strDelMethodCode, decDeliveryCost, dteDueDate) " +
-                "VALUES (@SQDoc, @SQCust, @SQDate, @SQRequired, GETDATE(), @SQReference, @SQUser, @SQType, @SQLayby, 0, @SQSub, @SQVAT, @SQTotal, @SQDiscPerc, @SQDisc, @SQCurrency, @SQForeign, @SQExchange, @SQSalesName, @SQTerm, @SQSoldTo, @SQShipTo, @SQNotes, @SQAddInfo, @SQStatus, @SQDelMethod, @SQDelCost, @SQDue)",
+                "strCurrency, bitIsForeign, decExchange, strSalesName, strTerm, strSoldTo, strShipTo, strNotes, strAddInfo, strStatusTypeCode, strDelMethodCode, decDeliveryCost) " +
+                "VALUES (@SQDoc, @SQCust, @SQDate, @SQRequired, GETDATE(), @SQReference, @SQUser, @SQType, @SQLayby, 0, @SQSub, @SQVAT, @SQTotal, @SQDiscPerc, @SQDisc, @SQCurrency, @SQForeign, @SQExchange, @SQSalesName, @SQTerm, @SQSoldTo, @SQShipTo, @SQNotes, @SQAddInfo, @SQStatus, @SQDelMethod, @SQDelCost)",
                 new { SQDoc = sales.DocumentNumber, SQCust = sales.CustName, SQDate = sales.JournalDate ?? DateTime.Today, SQRequired = sales.Required, SQReference = sales.Reference, SQUser = sales.UserName, SQType = OrderDocType(type),
                     SQLayby = type == ARSalesType.Layby || type == ARSalesType.LayBy, SQSub = sales.SubTotal, SQVAT = sales.VAT, SQTotal = sales.Total, SQDiscPerc = sales.DiscountPercentage, SQDisc = sales.DiscountAmount,
                     SQCurrency = string.IsNullOrEmpty(sales.CustomerCurrencyCode) ? sales.PL_HomeCurrencyCode : sales.CustomerCurrencyCode, SQForeign = sales.IsForeign, SQExchange = sales.ExchangeValue == 0 ? 1 : sales.ExchangeValue,
                     SQSalesName = sales.SelectedSalesPerson, SQTerm = sales.Term, SQSoldTo = sales.SoldTo, SQShipTo = sales.ShipTo, SQNotes = sales.Notes, SQAddInfo = sales.AdditionalInfo, SQStatus = sales.SelectedStatusType?.StatusTypeCode,
-                    SQDelMethod = sales.SelectedDeliveryMethod, SQDelCost = sales.DeliveryCost, SQDue = sales.DueDate });
+                    SQDelMethod = sales.SelectedDeliveryMethod, SQDelCost = sales.DeliveryCost });
             int number = 0;
             foreach (var line in Lines(sales))
                 db.Execute("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decQty, decQtyRemaining, decStockQty, decStockQtyRemain, strUnit, intType, decPriceEaInc, decLineTotInc, decLineTaxAmt, decLineTotExc, decLineDiscPerc, decLineDiscAmt, strTaxCode, strSalesName) " +

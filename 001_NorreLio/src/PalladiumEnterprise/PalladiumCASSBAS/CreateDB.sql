@@ -6781,7 +6781,6 @@ CREATE TABLE [dbo].[tblOrderDoc] (
     [intTransType] int NULL,
     [strJEDocID] nvarchar(100) NULL,
     [strInvDocID] nvarchar(100) NULL,
-    [dteDueDate] datetime NULL,
     [lngCustTrID] bigint NULL,
     [strSubFormated] nvarchar(100) NULL,
     [strVATFormatted] nvarchar(100) NULL,
