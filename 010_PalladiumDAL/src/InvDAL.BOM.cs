@@ -150,6 +150,12 @@ namespace Palladium.DAL
         /// <summary>The batch/expiry record the bin's stock belongs to, which the assembly form matches exactly when asked.</summary>
         [DataMember(IsRequired = false)]
         public long lngItemBatchExpiryId { get; set; }
+
+        /// <summary>The assembly form's match of a bin row to its line's part number.</summary>
+        public bool Equals(string strPartNumber, System.StringComparison comparisonType)
+        {
+            return string.Equals(this.strPartNumber, strPartNumber, comparisonType);
+        }
     }
 
     /// <summary>

@@ -27,6 +27,17 @@ Partial Public Class frmInvAssembly
         GridCellButtonClick(flxAssembly, e, True)
     End Sub
 
+    ''' <summary>A typed cell goes through the grid's after-edit, as the cell buttons' picks do.</summary>
+    Private Sub flxComponent_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flxComponent.AfterEdit
+        FlxAfterEditComponents(e.Col, e.Row, False, False)
+        _lastKeysCompo = Keys.Tab
+    End Sub
+
+    Private Sub flxAssembly_AfterEdit(ByVal sender As Object, ByVal e As RowColEventArgs) Handles flxAssembly.AfterEdit
+        FlxAfterEditAssembly(e.Col, e.Row, False, False)
+        _lastKeysItems = Keys.Tab
+    End Sub
+
     ''' <summary>Column 0 picks the item (typed text in strAutoSearch is used once), column 2 its location; the grid's after-edit then runs.</summary>
     Private Sub GridCellButtonClick(ByVal flx As C1FlexGrid, ByVal e As RowColEventArgs, ByVal blnAssembled As Boolean)
         Try
