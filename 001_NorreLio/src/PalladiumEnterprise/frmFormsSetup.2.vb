@@ -13,7 +13,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmFormsSetup
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmFormLocations_Load(sender As Object, e As EventArgs)
+    Private Sub frmFormLocations_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Label23.Text = mSystemVariables.PL_NameVoucher & ":"
         Me.Label25.Text = mSystemVariables.PL_NameVoucher & ":"
 

@@ -4094,7 +4094,7 @@ CREATE TABLE [dbo].[tblFiles] (
 )
 GO
 
--- In the order of clFormsSets' positional INSERT (88 values: 18 bitGlobal, 19 strMachine, the POS forms in the eight '' slots 78-85); clFormsSets reads strPOSCD at index 91, so columns 89-92 are computed.
+-- In the order of clFormsSets' positional INSERT (88 values: 18 bitGlobal, 19 strMachine, the POS forms in the eight '' slots 78-85); clFormsSets reads strPOSCD at index 91 into a String, so columns 89-92 are computed and strPOSCD is empty (SaveSet writes no POS customer-display form).
 CREATE TABLE [dbo].[tblForms] (
     [strPO] nvarchar(100) NULL,
     [strPI] nvarchar(100) NULL,
@@ -4187,16 +4187,17 @@ CREATE TABLE [dbo].[tblForms] (
     [col89] AS (CAST(NULL AS nvarchar(100))),
     [col90] AS (CAST(NULL AS nvarchar(100))),
     [col91] AS (CAST(NULL AS nvarchar(100))),
-    [strPOSCD] AS (CAST(NULL AS nvarchar(100)))
+    [strPOSCD] AS (CAST('' AS nvarchar(100)))
 )
 GO
 
+-- In the order clFormDocSets reads its columns by position.
 CREATE TABLE [dbo].[tblFormsDocs] (
-    [strForm] nvarchar(100) NULL,
+    [bitGlobal] bit NULL DEFAULT 0,
+    [strMachine] nvarchar(100) NULL,
     [strName] nvarchar(255) NULL,
     [intType] tinyint NULL,
-    [strMachine] nvarchar(100) NULL,
-    [bitGlobal] bit NULL DEFAULT 0,
+    [strForm] nvarchar(100) NULL,
     [strPrinter] nvarchar(100) NULL,
     [bitDocDefault] bit NULL DEFAULT 0,
     [lngID] bigint IDENTITY(1,1) NOT NULL,
@@ -4214,7 +4215,7 @@ CREATE TABLE [dbo].[tblFormsLabelDocs] (
 )
 GO
 
--- In the order of clFormsSets' positional INSERT (61 values, the POS printers in the eight '' slots 51-58); clFormsSets reads strPOSCD at index 64, so columns 62-65 are computed.
+-- In the order of clFormsSets' positional INSERT (61 values, the POS printers in the eight '' slots 51-58); clFormsSets reads strPOSCD at index 64 into a String, so columns 62-65 are computed and strPOSCD is empty.
 CREATE TABLE [dbo].[tblFormsP] (
     [strPO] nvarchar(100) NULL,
     [strPI] nvarchar(100) NULL,
@@ -4280,7 +4281,7 @@ CREATE TABLE [dbo].[tblFormsP] (
     [col62] AS (CAST(NULL AS nvarchar(100))),
     [col63] AS (CAST(NULL AS nvarchar(100))),
     [col64] AS (CAST(NULL AS nvarchar(100))),
-    [strPOSCD] AS (CAST(NULL AS nvarchar(100)))
+    [strPOSCD] AS (CAST('' AS nvarchar(100)))
 )
 GO
 
@@ -5876,9 +5877,10 @@ CREATE TABLE [dbo].[tblKenyaeTIMSItemClassifications] (
 )
 GO
 
+-- In the order clFormLabelDocSets reads its columns by position.
 CREATE TABLE [dbo].[tblLabelFormsDocs] (
-    [strMachine] nvarchar(100) NULL,
     [bitGlobal] bit NULL DEFAULT 0,
+    [strMachine] nvarchar(100) NULL,
     [strName] nvarchar(255) NULL,
     [strForm] nvarchar(100) NULL,
     [strPrinter] nvarchar(100) NULL,
