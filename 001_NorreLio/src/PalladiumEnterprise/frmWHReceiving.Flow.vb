@@ -498,9 +498,10 @@ Partial Public Class frmWHReceiving
         Next
     End Sub
 
-    ''' <summary>Record (toolbar and File menu): files the receipt once, as frmPurchases' Record does.</summary>
+    ''' <summary>Record (toolbar and File menu): files the receipt once, as frmPurchases' Record does; the menu item only while the button is
+    ''' enabled, so a recorded receipt shown is not filed again under a new number.</summary>
     Private Sub mnuFileRecord_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRecord.Click, mnuFileRecord.Click
-        If blnRecordInProgress Then Exit Sub
+        If blnRecordInProgress OrElse Not btnRecord.Enabled Then Exit Sub
         Try
             blnRecordInProgress = True
             Me.Cursor = Cursors.WaitCursor

@@ -36,6 +36,8 @@ Namespace Forms
                                     frm.LoadPOForReceiving("PO-000000001")
                                     frm.btnRecord.PerformClick()
                                     strNumber = If(frm.btnRecord.Enabled, "", frm.txtDocNumber.Text)
+                                    ' File > Record on the recorded receipt files nothing more.
+                                    frm.mnuFileRecord.PerformClick()
                                     ' A new receipt, then Previous Number: the recorded one is shown again.
                                     frm.btnNew.PerformClick()
                                     frm.btnPrev.PerformClick()
@@ -69,40 +71,7 @@ Namespace Forms
         <Fact>
         Public Sub RecordedReceiptIsAdjustedToASmallerQuantity()
             Dim strCompany As String = MakeCompany()
-            Dim lstErrors As New List(Of String)
-            Dim strNumber As String = ""
-            DialogPlay.Play(Sub()
-                                Using panel As New frmMain_Warehouse
-                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Receiving").Tag))
-                                End Using
-                                Using frm As frmWHReceiving = Application.OpenForms.OfType(Of frmWHReceiving)().Single()
-                                    frm.LoadPOForReceiving("PO-000000001")
-                                    frm.btnRecord.PerformClick()
-                                    ' The recorded receipt shown again, adjusted to 3 and recorded.
-                                    frm.btnNew.PerformClick()
-                                    frm.btnPrev.PerformClick()
-                                    frm.btnAdjust.PerformClick()
-                                    If frm.flxPurchases.StartEditing(1, 4) Then
-                                        frm.flxPurchases.Editor.Text = "3"
-                                        frm.flxPurchases.FinishEditing(False)
-                                    End If
-                                    frm.btnRecord.PerformClick()
-                                    strNumber = If(frm.btnRecord.Enabled, "", frm.txtDocNumber.Text)
-                                End Using
-                            End Sub,
-                            Function(dlg)
-                                If dlg.GetType().Name.Contains("MessageBox") Then
-                                    ' The short receipt leaves the rest on back order.
-                                    dlg.DialogResult = DialogResult.Yes
-                                    Return True
-                                End If
-                                If Not TypeOf dlg Is frmErrorDialog Then Return False
-                                lstErrors.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
-                                dlg.Close()
-                                Return True
-                            End Function)
-            Assert.Empty(lstErrors)
-            Assert.Equal("GR-000000001", strNumber)
+            Assert.Equal({"GR-000000001"}, Adjust(strCompany))
 
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
@@ -114,6 +83,62 @@ Namespace Forms
                 Assert.Equal("36.00|-36.00", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '2150' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
             End Using
         End Sub
+
+        ''' <summary>A receipt already taken up by its supplier invoice is not opened for adjusting.</summary>
+        <Fact>
+        Public Sub ConvertedReceiptIsNotAdjusted()
+            Dim strCompany As String = MakeCompany()
+            Assert.Equal({"The transaction you are trying to adjust has been partially or fully converted to an invoice document. No adjustments are allowed.", "not opened"},
+                         Adjust(strCompany, "UPDATE tblOrderDocPGDT SET decBuyGRVQtyRemain = 0, decStockGRVQtyRemain = 0"))
+        End Sub
+
+        ''' <summary>
+        ''' Opens Receiving from the Warehouse panel, receives the order and records it, shows the receipt again (New, Previous
+        ''' Number; strConvert run on the database first), adjusts it to 3 and records; gives the errors shown and the number recorded ("not opened" when Adjust refuses).
+        ''' </summary>
+        Private Function Adjust(ByVal strCompany As String, Optional ByVal strConvert As String = Nothing) As List(Of String)
+            Dim lstShown As New List(Of String)
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Warehouse
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Receiving").Tag))
+                                End Using
+                                Using frm As frmWHReceiving = Application.OpenForms.OfType(Of frmWHReceiving)().Single()
+                                    frm.LoadPOForReceiving("PO-000000001")
+                                    frm.btnRecord.PerformClick()
+                                    If strConvert IsNot Nothing Then
+                                        Using cn As New SqlConnection(strCompany)
+                                            cn.Open()
+                                            Call New SqlCommand(strConvert, cn).ExecuteNonQuery()
+                                        End Using
+                                    End If
+                                    frm.btnNew.PerformClick()
+                                    frm.btnPrev.PerformClick()
+                                    frm.btnAdjust.PerformClick()
+                                    If Not frm.btnRecord.Enabled Then
+                                        lstShown.Add("not opened")
+                                        Return
+                                    End If
+                                    If frm.flxPurchases.StartEditing(1, 4) Then
+                                        frm.flxPurchases.Editor.Text = "3"
+                                        frm.flxPurchases.FinishEditing(False)
+                                    End If
+                                    frm.btnRecord.PerformClick()
+                                    lstShown.Add(If(frm.btnRecord.Enabled, "not recorded", frm.txtDocNumber.Text))
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If dlg.GetType().Name.Contains("MessageBox") Then
+                                    ' The short receipt leaves the rest on back order.
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End If
+                                If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                lstShown.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Return lstShown
+        End Function
 
         ''' <summary>The sample company with 10 widgets in MAIN (a receiving bin R1) and an order PO-000000001 for 5 more at 12.00.</summary>
         Private Function MakeCompany() As String
