@@ -485,15 +485,19 @@ Public Module mEnums
         Authorization = 3
     End Enum
 
+    ' tblCoOpts.intARConfirmDelDtOnSaleDoc, the company options' three choices: 0 Block (saved as
+    ' Allow; the sales and delivery advice forms' Disabled, Force and DefaultButShowWarning: a
+    ' non-admin needs an authoriser, an admin a Yes/No), 1 Warning (Enabled, ShowWarning: everyone
+    ' gets a Yes/No) and 2 Ignore (no delivery-day check).
     Public Enum PL_ARConfirmDeliveryDateOnSale
         Disabled = 0
         Allow = 0
-        Ignore = 0
+        Force = 0
+        DefaultButShowWarning = 0
         Warning = 1
         Enabled = 1
         ShowWarning = 1
-        DefaultButShowWarning = 1
-        Force = 2
+        Ignore = 2
     End Enum
 
     Public Enum PL_InvAlertOnMinMarginPerc

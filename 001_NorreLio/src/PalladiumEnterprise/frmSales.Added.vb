@@ -24,7 +24,7 @@ Partial Public Class frmSales
             sSQL += " bitBlockOrigInvReprint, bitARAutoPrintInv, bitARClearDocs, bitARAllowProcessTotal, bitProjSales, intBlockOnOverdueINV, bitPCAllocPerc, bitARIncludeOpenOrdersInCreditLimit, bitARSalesPersonLevel,"
             sSQL += " intGPCalcInvLevel, intGPCalcLPP, intOverCreditLimit, intBlockOnOverdueORD, bitBlockOnOverdueORDConvert, bitOverCreditLimitConvert, decCreditBlockSILimit, decCreditBlockSOLimit,"
             sSQL += " bitWHAutoAssignPT, bitAutoInvokeDA, blnARRequestVAT, decARMinValueForVAT, intSOUnavailable, bitActivateProcessingDocument, intBlockOverCreditLimitINV, decBlockOverCreditLimitINV, decBlockOverCreditLimitSO,"
-            sSQL += " bitARDefSP, bitARReceiptsOnSalesOrder"
+            sSQL += " bitARDefSP, bitARReceiptsOnSalesOrder, intARConfirmDelDtOnSaleDoc"
             sSQL += " FROM tblCoOpts"
             Using drCS As SqlDataReader = New SqlCommand(sSQL, cn).ExecuteReader
                 While drCS.Read
@@ -77,6 +77,8 @@ Partial Public Class frmSales
                     decBlockOverCreditLimitSO = drCS(46)
                     blnARDefSP = drCS(47)
                     blnAllowReceiptOnSalesOrder = CBool(drCS(48))
+                    ' The delivery-day check's setting, as the delivery advice form reads it.
+                    ConfirmDeliveryDateOnSaleDocumentRequired = CType(drCS(49), mEnums.PL_ARConfirmDeliveryDateOnSale)
                 End While
                 drCS.Close()
             End Using

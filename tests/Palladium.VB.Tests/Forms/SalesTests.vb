@@ -270,6 +270,39 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub InvoiceOnANonDeliveryDayRecordsWithoutAskingWhenTheCompanyIgnoresDeliveryDays()
+            ' Blue Bay has no delivery days; the company's delivery-day check is set to Ignore.
+            Dim strCompany As String = StockedCompany()
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCoOpts SET intARConfirmDelDtOnSaleDoc = @Ignore", cn)
+                cn.Open()
+                cmd.Parameters.AddWithValue("@Ignore", CInt(mEnums.PL_ARConfirmDeliveryDateOnSale.Ignore))
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim strInvoice As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("1", Scalar(strCompany, "SELECT COUNT(*) FROM tblInvoiceDoc WHERE strInvDocID = '" & strInvoice & "'"))
+        End Sub
+
+        <Fact>
         Public Sub InvoiceCreditedIsReloadedAndTakesBackStockAndBalance()
             Dim strCompany As String = StockedCompany()
             Dim strCredit As String = Nothing, strReloaded As String = Nothing
