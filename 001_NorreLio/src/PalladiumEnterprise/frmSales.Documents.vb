@@ -522,6 +522,13 @@ Partial Public Class frmSales
             blnAdjusting = False
             blnAdjustingInv = False
             txtDocNumber.Text = GetNextDocNumber(0)
+            ' On an invoice each line takes its bins as LoadInvForCredit's lines do.
+            For r As Integer = 1 To flxSales.Rows.Count - 1
+                If TransactionType <> SalesType.Invoice OrElse Len(CStr(flxSales(r, COL_PARTNO))) = 0 Then Continue For
+                flxSales(r, intId) = r
+                If CInt(flxSales(r, COL_TYPE)) <> 5 Then getAllBinItems(CStr(flxSales(r, COL_PARTNO)), CStr(flxSales(r, COL_STORAGE_BIN)), r, CInt(flxSales(r, COL_TYPE)), txtDocNumber.Text)
+                CheckQuantityAvailable(r)
+            Next
         End If
     End Sub
 

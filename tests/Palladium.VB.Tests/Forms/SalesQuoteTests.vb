@@ -49,7 +49,7 @@ Namespace Forms
         End Function
 
         ''' <summary>What the customer picker's OK leads to; three widgets at 20.00, standard rate; then Record.</summary>
-        Private Shared Sub RecordQuote(ByVal frm As frmSalesQuote)
+        Friend Shared Sub RecordQuote(ByVal frm As frmSalesQuote)
             frm.txtCustNumber.Text = "Blue Bay Traders"
             frm.SetCustomer(False)
             ' The customer has no delivery locations: the ship-to is typed.

@@ -270,6 +270,41 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub QuoteTransferredOntoAnInvoiceIsPosted()
+            ' A freehand quote (the AR panel's Quotes) for three widgets at 20.00, taken onto an invoice by its Transfer AR.
+            Dim strCompany As String = StockedCompany()
+            Dim strInvoice As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Quotes").Tag))
+                                    End Using
+                                    Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                                        SalesQuoteTests.RecordQuote(frm)
+                                        frm.mnuSalesInvoice.PerformClick()
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "Sales Person is Blank. Do you want to continue?" and "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' Posted: three widgets out of stock, the customer owing 3 x 20.00 + 15 %.
+            Assert.Equal("IN-000000001", strInvoice)
+            Assert.Equal("7.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("69.00", Scalar(strCompany, "SELECT CAST(decBalDue AS decimal(19,2)) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+        End Sub
+
+        <Fact>
         Public Sub InvoiceOnANonDeliveryDayRecordsWithoutAskingWhenTheCompanyIgnoresDeliveryDays()
             ' Blue Bay has no delivery days; the company's delivery-day check is set to Ignore.
             Dim strCompany As String = StockedCompany()

@@ -4722,7 +4722,7 @@ CREATE TABLE [dbo].[tblInvoiceDoc] (
     [strStatusTypeCode] nvarchar(100) NULL,
     [strCNReasonCode] nvarchar(100) NULL,
     [bitBookmark] bit NULL DEFAULT 0,
-    [col59] nvarchar(255) NULL,
+    [dteSystemDateTime] datetime NULL,
     [strPaidBy] nvarchar(100) NULL,
     [intSentDoc] int NULL,
     [strVat] nvarchar(100) NULL,
@@ -4810,7 +4810,17 @@ CREATE TABLE [dbo].[tblInvoiceDocDT] (
     [strLineField12] nvarchar(100) NULL,
     [decLineTotExcF] decimal(19,4) NULL DEFAULT 0,
     [decItemWeight] decimal(19,4) NULL DEFAULT 0,
-    [strStockUnit] nvarchar(100) NULL
+    [strStockUnit] nvarchar(100) NULL,
+    [bitContainerItem] bit NULL DEFAULT 0,
+    [decEaIncTaxF] decimal(19,4) NULL DEFAULT 0,
+    [decLastPPUnit] decimal(19,4) NULL DEFAULT 0,
+    [decLineDiscPerc] decimal(19,4) NULL DEFAULT 0,
+    [decSOQty] decimal(19,4) NULL DEFAULT 0,
+    [decSOQtyRemain] decimal(19,4) NULL DEFAULT 0,
+    [decStandardCost] decimal(19,4) NULL DEFAULT 0,
+    [decVolumetricWeight] decimal(19,4) NULL DEFAULT 0,
+    [imgTaxObj] varbinary(max) NULL,
+    [uidTransactionFieldID] uniqueidentifier NULL
 )
 GO
 
