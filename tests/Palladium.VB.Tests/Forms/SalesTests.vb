@@ -270,6 +270,74 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub QuoteTransferredOntoAnInvoiceIsPosted()
+            ' A freehand quote (the AR panel's Quotes) for three widgets at 20.00, taken onto an invoice by its Transfer AR.
+            Dim strCompany As String = StockedCompany()
+            Dim strInvoice As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Quotes").Tag))
+                                    End Using
+                                    Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                                        SalesQuoteTests.RecordQuote(frm)
+                                        frm.mnuSalesInvoice.PerformClick()
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' Yes to "Sales Person is Blank. Do you want to continue?" and "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' Posted: three widgets out of stock, the customer owing 3 x 20.00 + 15 %.
+            Assert.Equal("IN-000000001", strInvoice)
+            Assert.Equal("7.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("69.00", Scalar(strCompany, "SELECT CAST(decBalDue AS decimal(19,2)) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+        End Sub
+
+        <Fact>
+        Public Sub InvoiceOnANonDeliveryDayRecordsWithoutAskingWhenTheCompanyIgnoresDeliveryDays()
+            ' Blue Bay has no delivery days; the company's delivery-day check is set to Ignore.
+            Dim strCompany As String = StockedCompany()
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCoOpts SET intARConfirmDelDtOnSaleDoc = @Ignore", cn)
+                cn.Open()
+                cmd.Parameters.AddWithValue("@Ignore", CInt(mEnums.PL_ARConfirmDeliveryDateOnSale.Ignore))
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim strInvoice As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.txtCustNumber.Text = "Blue Bay Traders"
+                                        frm.SetCustomer(False)
+                                        frm.cboPayment.SelectedItem = "Account"
+                                        Edit(frm.flxSales, 1, 1, "WIDGET")
+                                        Edit(frm.flxSales, 1, 4, "2")
+                                        Edit(frm.flxSales, 1, 11, "S")
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("1", Scalar(strCompany, "SELECT COUNT(*) FROM tblInvoiceDoc WHERE strInvDocID = '" & strInvoice & "'"))
+        End Sub
+
+        <Fact>
         Public Sub InvoiceCreditedIsReloadedAndTakesBackStockAndBalance()
             Dim strCompany As String = StockedCompany(server)
             Dim strCredit As String = Nothing, strReloaded As String = Nothing
