@@ -283,6 +283,77 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub CompanySetupSavesTheCompanysDetailsAndInExclusiveModeItsYear()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim strSavedName As String = mSysVariables.PL_CurrentCompanyName
+            Dim dteSaved() As Date = {mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds}
+            Dim blnDatesOpen As Boolean = False
+            Try
+                RunItem("CompanySetup",
+                        Function(dlg)
+                            Dim frm As frmCompanySetup = TryCast(dlg, frmCompanySetup)
+                            If frm Is Nothing Then Return False
+                            blnDatesOpen = frm.dtpCurYearBegan.Enabled And Not frm.lblDatesNoModify.Visible
+                            frm.txtName.Text = "Harbour Traders"
+                            frm.dtpCurYearBegan.Value = #3/1/2026#
+                            frm.dtpCurYearEnds.Value = #2/28/2027#
+                            frm.btnSave.PerformClick()
+                            Return True
+                        End Function, True)
+            Finally ' the session's company as the tests after it expect it
+                mSysVariables.PL_CurrentCompanyName = strSavedName
+                mSysVariables.dteCurrentYearBegan = dteSaved(0) : mSysVariables.dteCurrentYearEnds = dteSaved(1)
+            End Try
+            Assert.True(blnDatesOpen) ' the year's dates are open in exclusive mode only
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strName + ' ' + CONVERT(varchar, dteYearStarts, 23) + ' ' + CONVERT(varchar, dteYearEnds, 23) FROM tblCompany", cn)
+                cn.Open()
+                Assert.Equal("Harbour Traders 2026-03-01 2027-02-28", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub HistoryIsSwitchedOnAndThenFinished()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim blnSaved As Boolean = mSystemVariables.PL_HistoryOn
+            Dim lstSeen As New List(Of String)
+            Dim answer As Func(Of Form, Boolean) = Nothing
+            answer =
+                Function(dlg)
+                    Dim frm As frmHistoryClose = TryCast(dlg, frmHistoryClose)
+                    If frm IsNot Nothing Then
+                        DialogPlay.Play(Sub() frm.btnClose.PerformClick(), answer) ' it tells the history is closed: Mono fires no tick while this one runs
+                        Return True
+                    End If
+                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                    lstSeen.Add(dlg.Text)
+                    dlg.DialogResult = DialogResult.Yes
+                    Return True
+                End Function
+            Dim strHistory As Func(Of String) =
+                Function()
+                    Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(blnHistoryOn AS varchar) FROM tblHistoryOn", cn)
+                        cn.Open()
+                        Return CStr(cmd.ExecuteScalar())
+                    End Using
+                End Function
+            Try
+                mSystemVariables.PL_HistoryOn = False ' the sample company's
+                RunItem("Switch On History", answer, True)
+                Assert.True(mSystemVariables.PL_HistoryOn)
+                Assert.Equal("1", strHistory())
+                RunItem("Finish Entering History", answer, True)
+                Assert.False(mSystemVariables.PL_HistoryOn)
+                Assert.Equal("0", strHistory())
+            Finally
+                mSystemVariables.PL_HistoryOn = blnSaved
+            End Try
+            Assert.Equal(3, lstSeen.Count) ' asked, told it is on; told it is closed
+        End Sub
+
     End Class
 
 End Namespace
