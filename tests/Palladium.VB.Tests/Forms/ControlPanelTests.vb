@@ -354,6 +354,47 @@ Namespace Forms
             Assert.Equal(3, lstSeen.Count) ' asked, told it is on; told it is closed
         End Sub
 
+        <Fact>
+        Public Sub OpeningBalancesImportsTheInventorySheetIntoTheItemsDefaultBin()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive, decSumAvail, decSumOnHand, decSumValue, decSumOpenQty, decSumOpenValue) VALUES ('WID-1', 'Widget', 1, 'Each', 1, 0, 0, 0, 0, 0, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decOpenQty, decOpenValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 0, 0)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 0, 0, 0, 1, 1)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            ' The sheet: item, location, quantity, value, bin.
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30open" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Using sheet As New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "Inventory"}
+                sheet.Rows.Count = 2
+                sheet.Cols.Count = 6
+                sheet(1, 1) = "WID-1" : sheet(1, 2) = "MAIN" : sheet(1, 3) = 10D : sheet(1, 4) = 25D : sheet(1, 5) = "M1"
+                sheet.SaveExcel(strFile)
+            End Using
+            Dim blnSaved As Boolean = mSystemVariables.PL_HistoryOn
+            Try
+                mSystemVariables.PL_HistoryOn = True ' opening balances are entered while history is on
+                RunItem("OpeningBalances",
+                        Function(dlg)
+                            Dim frm As frmImportOpeningBalances = TryCast(dlg, frmImportOpeningBalances)
+                            If frm Is Nothing Then Return False
+                            frm.optInvHist.Checked = True
+                            frm.txtCoLoc.Text = strFile
+                            frm.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+            Finally
+                mSystemVariables.PL_HistoryOn = blnSaved
+                IO.File.Delete(strFile)
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(CAST(e.decOnHand AS int) AS varchar) + '/' + CAST(CAST(e.decValue AS int) AS varchar) + '/' + CAST(CAST(e.decOpenQty AS int) AS varchar) + ' ' + CAST(CAST(i.decSumOnHand AS int) AS varchar) + ' ' + CAST(CAST(b.decOnHand AS int) AS varchar) FROM tblInvExt e JOIN tblInv i ON i.strPartNumber = e.strPartNumber JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber WHERE e.strPartNumber = 'WID-1'", cn)
+                cn.Open()
+                Assert.Equal("10/25/10 10 10", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
