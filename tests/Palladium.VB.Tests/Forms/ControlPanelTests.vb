@@ -354,6 +354,35 @@ Namespace Forms
             Assert.Equal(3, lstSeen.Count) ' asked, told it is on; told it is closed
         End Sub
 
+        ''' <summary>Runs the Opening Balances item on a one-row sheet of the kind the chosen option imports (history on, as the item asks).</summary>
+        Private Shared Sub ImportOpeningSheet(ByVal [option] As Func(Of frmImportOpeningBalances, RadioButton), ByVal row() As Object)
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30open" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Using sheet As New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "Import"}
+                sheet.Rows.Count = 2
+                sheet.Cols.Count = row.Length + 1
+                For c As Integer = 0 To row.Length - 1
+                    sheet(1, c + 1) = row(c)
+                Next
+                sheet.SaveExcel(strFile)
+            End Using
+            Dim blnSaved As Boolean = mSystemVariables.PL_HistoryOn
+            Try
+                mSystemVariables.PL_HistoryOn = True
+                RunItem("OpeningBalances",
+                        Function(dlg)
+                            Dim frm As frmImportOpeningBalances = TryCast(dlg, frmImportOpeningBalances)
+                            If frm Is Nothing Then Return False
+                            [option](frm).Checked = True
+                            frm.txtCoLoc.Text = strFile
+                            frm.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+            Finally
+                mSystemVariables.PL_HistoryOn = blnSaved
+                IO.File.Delete(strFile)
+            End Try
+        End Sub
+
         <Fact>
         Public Sub OpeningBalancesImportsTheInventorySheetIntoTheItemsDefaultBin()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
@@ -364,34 +393,43 @@ Namespace Forms
                 "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 0, 0, 0, 1, 1)")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
-            ' The sheet: item, location, quantity, value, bin.
-            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30open" & Guid.NewGuid().ToString("N") & ".xlsx")
-            Using sheet As New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "Inventory"}
-                sheet.Rows.Count = 2
-                sheet.Cols.Count = 6
-                sheet(1, 1) = "WID-1" : sheet(1, 2) = "MAIN" : sheet(1, 3) = 10D : sheet(1, 4) = 25D : sheet(1, 5) = "M1"
-                sheet.SaveExcel(strFile)
-            End Using
-            Dim blnSaved As Boolean = mSystemVariables.PL_HistoryOn
-            Try
-                mSystemVariables.PL_HistoryOn = True ' opening balances are entered while history is on
-                RunItem("OpeningBalances",
-                        Function(dlg)
-                            Dim frm As frmImportOpeningBalances = TryCast(dlg, frmImportOpeningBalances)
-                            If frm Is Nothing Then Return False
-                            frm.optInvHist.Checked = True
-                            frm.txtCoLoc.Text = strFile
-                            frm.OK_Button.PerformClick()
-                            Return True
-                        End Function)
-            Finally
-                mSystemVariables.PL_HistoryOn = blnSaved
-                IO.File.Delete(strFile)
-            End Try
+            ImportOpeningSheet(Function(frm) frm.optInvHist, {"WID-1", "MAIN", 10D, 25D, "M1"}) ' item, location, quantity, value, bin
 
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(CAST(e.decOnHand AS int) AS varchar) + '/' + CAST(CAST(e.decValue AS int) AS varchar) + '/' + CAST(CAST(e.decOpenQty AS int) AS varchar) + ' ' + CAST(CAST(i.decSumOnHand AS int) AS varchar) + ' ' + CAST(CAST(b.decOnHand AS int) AS varchar) FROM tblInvExt e JOIN tblInv i ON i.strPartNumber = e.strPartNumber JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber WHERE e.strPartNumber = 'WID-1'", cn)
                 cn.Open()
                 Assert.Equal("10/25/10 10 10", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OpeningBalancesImportsACustomersOpenInvoiceIntoItsBalance()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCustomers SET strTerm = '30 Days'")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            Dim dteSaved As Date = mSysVariables.dteCurrentYearBegan
+            mSysVariables.dteCurrentYearBegan = #1/1/2026# ' the session's year, from which the customer's purchases this year count
+            Try
+                ImportOpeningSheet(Function(frm) frm.optCustAged, {"Blue Bay Traders", "OB-1001", #12/15/2025#, "Invoice", 1150D, 0D}) ' customer, invoice, date, type, amount, foreign amount
+            Finally
+                mSysVariables.dteCurrentYearBegan = dteSaved
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT d.strInvDocID + ' ' + CAST(CAST(d.decTotal AS int) AS varchar) + ' ' + CAST(d.bitHistoryTrans AS varchar) + ' ' + CAST(CAST(c.decBalDue AS int) AS varchar) FROM tblInvoiceDoc d JOIN tblCustomers c ON c.strCustName = d.strCustName", cn)
+                cn.Open()
+                Assert.Equal("OB-1001 1150 1 1150", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OpeningBalancesImportsASuppliersOpenInvoiceIntoItsBalance()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            ImportOpeningSheet(Function(frm) frm.optVendorAged, {"Acme Supplies", "AC-77", #12/15/2025#, "Invoice", 800D, 0D}) ' supplier, invoice, date, type, amount, foreign amount
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT t.strInvPDocID + ' ' + CAST(CAST(v.decBalDue AS int) AS varchar) FROM tblVendTrans t JOIN tblVendors v ON v.strVendName = t.strVendName", cn)
+                cn.Open()
+                Assert.Equal("AC-77 800", CStr(cmd.ExecuteScalar()))
             End Using
         End Sub
 
