@@ -433,6 +433,51 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ItemDescriptionsItemImportsTheEditedSheetAndBuildsTheNewDescription()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvDescription (strDescription, intOrder) VALUES ('Finish', 1), ('Size', 2)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive) VALUES ('VALVE', 'Valve', 1, 'Each', 1, 0)",
+                "INSERT INTO tblInvDescriptionList (strPartNumber, strDescription, strDescriptionValue, intDescriptionOrder) VALUES ('VALVE', 'Finish', 'Brass', 1)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30desc" & Guid.NewGuid().ToString("N") & ".xlsx")
+            ' Mono's file dialogs: the file's name typed, then Open or Save; the import's question answered Yes.
+            Dim answer As Func(Of Form, Boolean) =
+                Function(dlg)
+                    If dlg.GetType().Name = "MessageBoxForm" Then
+                        dlg.DialogResult = DialogResult.Yes
+                        Return True
+                    End If
+                    dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
+                    dlg.Controls.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                    Return True
+                End Function
+            Try
+                RunItem("ItemDescription", Function(dlg) False)
+                Using frm As frmItemDescriptionImportExport = Application.OpenForms.OfType(Of frmItemDescriptionImportExport)().Single()
+                    Dim grid = frm.flxImportExport
+                    frm.btnGetData.PerformClick()
+                    Assert.Equal("Brass", CStr(grid(1, "NewPartDescription")))
+                    grid(1, "Size") = "DN50" ' the sheet as the user fills it in
+                    DialogPlay.Play(Sub() frm.btnExport.PerformClick(), answer)
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(), answer)
+                    Assert.Equal("Brass DN50", CStr(grid(1, "NewPartDescription")))
+                    Using main As New frmMain ' the program's main window, whose open windows the import refreshes
+                        mSystemVariables.MainForm = main
+                        DialogPlay.Play(Sub() frm.btnImport.PerformClick(), answer)
+                    End Using
+                End Using
+            Finally
+                mSystemVariables.MainForm = Nothing
+                IO.File.Delete(strFile)
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT i.strDesc + '|' + STRING_AGG(l.strDescription + '=' + l.strDescriptionValue, ',') WITHIN GROUP (ORDER BY l.intDescriptionOrder) FROM tblInv i JOIN tblInvDescriptionList l ON l.strPartNumber = i.strPartNumber WHERE i.strPartNumber = 'VALVE' GROUP BY i.strDesc", cn)
+                cn.Open()
+                Assert.Equal("Brass DN50|Finish=Brass,Size=DN50", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
