@@ -283,6 +283,201 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub CompanySetupSavesTheCompanysDetailsAndInExclusiveModeItsYear()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim strSavedName As String = mSysVariables.PL_CurrentCompanyName
+            Dim dteSaved() As Date = {mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds}
+            Dim blnDatesOpen As Boolean = False
+            Try
+                RunItem("CompanySetup",
+                        Function(dlg)
+                            Dim frm As frmCompanySetup = TryCast(dlg, frmCompanySetup)
+                            If frm Is Nothing Then Return False
+                            blnDatesOpen = frm.dtpCurYearBegan.Enabled And Not frm.lblDatesNoModify.Visible
+                            frm.txtName.Text = "Harbour Traders"
+                            frm.dtpCurYearBegan.Value = #3/1/2026#
+                            frm.dtpCurYearEnds.Value = #2/28/2027#
+                            frm.btnSave.PerformClick()
+                            Return True
+                        End Function, True)
+            Finally ' the session's company as the tests after it expect it
+                mSysVariables.PL_CurrentCompanyName = strSavedName
+                mSysVariables.dteCurrentYearBegan = dteSaved(0) : mSysVariables.dteCurrentYearEnds = dteSaved(1)
+            End Try
+            Assert.True(blnDatesOpen) ' the year's dates are open in exclusive mode only
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT strName + ' ' + CONVERT(varchar, dteYearStarts, 23) + ' ' + CONVERT(varchar, dteYearEnds, 23) FROM tblCompany", cn)
+                cn.Open()
+                Assert.Equal("Harbour Traders 2026-03-01 2027-02-28", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub HistoryIsSwitchedOnAndThenFinished()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim blnSaved As Boolean = mSystemVariables.PL_HistoryOn
+            Dim lstSeen As New List(Of String)
+            Dim answer As Func(Of Form, Boolean) = Nothing
+            answer =
+                Function(dlg)
+                    Dim frm As frmHistoryClose = TryCast(dlg, frmHistoryClose)
+                    If frm IsNot Nothing Then
+                        DialogPlay.Play(Sub() frm.btnClose.PerformClick(), answer) ' it tells the history is closed: Mono fires no tick while this one runs
+                        Return True
+                    End If
+                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                    lstSeen.Add(dlg.Text)
+                    dlg.DialogResult = DialogResult.Yes
+                    Return True
+                End Function
+            Dim strHistory As Func(Of String) =
+                Function()
+                    Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(blnHistoryOn AS varchar) FROM tblHistoryOn", cn)
+                        cn.Open()
+                        Return CStr(cmd.ExecuteScalar())
+                    End Using
+                End Function
+            Try
+                mSystemVariables.PL_HistoryOn = False ' the sample company's
+                RunItem("Switch On History", answer, True)
+                Assert.True(mSystemVariables.PL_HistoryOn)
+                Assert.Equal("1", strHistory())
+                RunItem("Finish Entering History", answer, True)
+                Assert.False(mSystemVariables.PL_HistoryOn)
+                Assert.Equal("0", strHistory())
+            Finally
+                mSystemVariables.PL_HistoryOn = blnSaved
+            End Try
+            Assert.Equal(3, lstSeen.Count) ' asked, told it is on; told it is closed
+        End Sub
+
+        ''' <summary>Runs the Opening Balances item on a one-row sheet of the kind the chosen option imports (history on, as the item asks).</summary>
+        Private Shared Sub ImportOpeningSheet(ByVal [option] As Func(Of frmImportOpeningBalances, RadioButton), ByVal row() As Object)
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30open" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Using sheet As New C1.Win.C1FlexGrid.C1FlexGrid With {.Name = "Import"}
+                sheet.Rows.Count = 2
+                sheet.Cols.Count = row.Length + 1
+                For c As Integer = 0 To row.Length - 1
+                    sheet(1, c + 1) = row(c)
+                Next
+                sheet.SaveExcel(strFile)
+            End Using
+            Dim blnSaved As Boolean = mSystemVariables.PL_HistoryOn
+            Try
+                mSystemVariables.PL_HistoryOn = True
+                RunItem("OpeningBalances",
+                        Function(dlg)
+                            Dim frm As frmImportOpeningBalances = TryCast(dlg, frmImportOpeningBalances)
+                            If frm Is Nothing Then Return False
+                            [option](frm).Checked = True
+                            frm.txtCoLoc.Text = strFile
+                            frm.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+            Finally
+                mSystemVariables.PL_HistoryOn = blnSaved
+                IO.File.Delete(strFile)
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub OpeningBalancesImportsTheInventorySheetIntoTheItemsDefaultBin()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive, decSumAvail, decSumOnHand, decSumValue, decSumOpenQty, decSumOpenValue) VALUES ('WID-1', 'Widget', 1, 'Each', 1, 0, 0, 0, 0, 0, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decOpenQty, decOpenValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 0, 0)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
+                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 0, 0, 0, 1, 1)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            ImportOpeningSheet(Function(frm) frm.optInvHist, {"WID-1", "MAIN", 10D, 25D, "M1"}) ' item, location, quantity, value, bin
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(CAST(e.decOnHand AS int) AS varchar) + '/' + CAST(CAST(e.decValue AS int) AS varchar) + '/' + CAST(CAST(e.decOpenQty AS int) AS varchar) + ' ' + CAST(CAST(i.decSumOnHand AS int) AS varchar) + ' ' + CAST(CAST(b.decOnHand AS int) AS varchar) FROM tblInvExt e JOIN tblInv i ON i.strPartNumber = e.strPartNumber JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber WHERE e.strPartNumber = 'WID-1'", cn)
+                cn.Open()
+                Assert.Equal("10/25/10 10 10", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OpeningBalancesImportsACustomersOpenInvoiceIntoItsBalance()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCustomers SET strTerm = '30 Days'")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            Dim dteSaved As Date = mSysVariables.dteCurrentYearBegan
+            mSysVariables.dteCurrentYearBegan = #1/1/2026# ' the session's year, from which the customer's purchases this year count
+            Try
+                ImportOpeningSheet(Function(frm) frm.optCustAged, {"Blue Bay Traders", "OB-1001", #12/15/2025#, "Invoice", 1150D, 0D}) ' customer, invoice, date, type, amount, foreign amount
+            Finally
+                mSysVariables.dteCurrentYearBegan = dteSaved
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT d.strInvDocID + ' ' + CAST(CAST(d.decTotal AS int) AS varchar) + ' ' + CAST(d.bitHistoryTrans AS varchar) + ' ' + CAST(CAST(c.decBalDue AS int) AS varchar) FROM tblInvoiceDoc d JOIN tblCustomers c ON c.strCustName = d.strCustName", cn)
+                cn.Open()
+                Assert.Equal("OB-1001 1150 1 1150", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OpeningBalancesImportsASuppliersOpenInvoiceIntoItsBalance()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            ImportOpeningSheet(Function(frm) frm.optVendorAged, {"Acme Supplies", "AC-77", #12/15/2025#, "Invoice", 800D, 0D}) ' supplier, invoice, date, type, amount, foreign amount
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT t.strInvPDocID + ' ' + CAST(CAST(v.decBalDue AS int) AS varchar) FROM tblVendTrans t JOIN tblVendors v ON v.strVendName = t.strVendName", cn)
+                cn.Open()
+                Assert.Equal("AC-77 800", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ItemDescriptionsItemImportsTheEditedSheetAndBuildsTheNewDescription()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvDescription (strDescription, intOrder) VALUES ('Finish', 1), ('Size', 2)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive) VALUES ('VALVE', 'Valve', 1, 'Each', 1, 0)",
+                "INSERT INTO tblInvDescriptionList (strPartNumber, strDescription, strDescriptionValue, intDescriptionOrder) VALUES ('VALVE', 'Finish', 'Brass', 1)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h30desc" & Guid.NewGuid().ToString("N") & ".xlsx")
+            ' Mono's file dialogs: the file's name typed, then Open or Save; the import's question answered Yes.
+            Dim answer As Func(Of Form, Boolean) =
+                Function(dlg)
+                    If dlg.GetType().Name = "MessageBoxForm" Then
+                        dlg.DialogResult = DialogResult.Yes
+                        Return True
+                    End If
+                    dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strFile
+                    dlg.Controls.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                    Return True
+                End Function
+            Try
+                RunItem("ItemDescription", Function(dlg) False)
+                Using frm As frmItemDescriptionImportExport = Application.OpenForms.OfType(Of frmItemDescriptionImportExport)().Single()
+                    Dim grid = frm.flxImportExport
+                    frm.btnGetData.PerformClick()
+                    Assert.Equal("Brass", CStr(grid(1, "NewPartDescription")))
+                    grid(1, "Size") = "DN50" ' the sheet as the user fills it in
+                    DialogPlay.Play(Sub() frm.btnExport.PerformClick(), answer)
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(), answer)
+                    Assert.Equal("Brass DN50", CStr(grid(1, "NewPartDescription")))
+                    Using main As New frmMain ' the program's main window, whose open windows the import refreshes
+                        mSystemVariables.MainForm = main
+                        DialogPlay.Play(Sub() frm.btnImport.PerformClick(), answer)
+                    End Using
+                End Using
+            Finally
+                mSystemVariables.MainForm = Nothing
+                IO.File.Delete(strFile)
+            End Try
+
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT i.strDesc + '|' + STRING_AGG(l.strDescription + '=' + l.strDescriptionValue, ',') WITHIN GROUP (ORDER BY l.intDescriptionOrder) FROM tblInv i JOIN tblInvDescriptionList l ON l.strPartNumber = i.strPartNumber WHERE i.strPartNumber = 'VALVE' GROUP BY i.strDesc", cn)
+                cn.Open()
+                Assert.Equal("Brass DN50|Finish=Brass,Size=DN50", CStr(cmd.ExecuteScalar()))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
