@@ -20,7 +20,7 @@ namespace Palladium.ViewModels.HelperClasses
         {
             if (SystemVariables.IsHybridApplication)
             {
-                Assembly asm = Assembly.LoadFrom(AppDomain.CurrentDomain.BaseDirectory + "/App.exe");
+                Assembly asm = Assembly.LoadFrom(AppDomain.CurrentDomain.BaseDirectory + "/Palladium Enterprise.exe");
                 if (asm != null)
                 {
                     var dd = asm.GetTypes().ToList();
@@ -47,7 +47,7 @@ namespace Palladium.ViewModels.HelperClasses
         {
             if (SystemVariables.IsHybridApplication)
             {
-                Assembly asm = Assembly.LoadFrom(AppDomain.CurrentDomain.BaseDirectory + "/App.exe");
+                Assembly asm = Assembly.LoadFrom(AppDomain.CurrentDomain.BaseDirectory + "/Palladium Enterprise.exe");
                 if (asm != null)
                 {
                     var dd = asm.GetTypes().ToList();
