@@ -76,7 +76,7 @@ namespace Palladium.BusinessService.AccountsReceivable
         /// <summary>The item as a freehand line takes it: description, unit, its last cost and its vendor.</summary>
         public OrderDocQDTEntity GetGridData(string partNumber, string selectedCurrency)
         {
-            return Single<OrderDocQDTEntity>("SELECT strDesc AS PartDesc, strStockUnit AS Unit, ISNULL(decLastPPUnit, 0) AS Cost, strLocName AS Location, strVendName AS VendName, strField1 AS InvField1, strField2 AS InvField2, strField3 AS InvField3, strField4 AS InvField4, strField5 AS InvField5, strField6 AS InvField6 FROM tblInv WHERE strPartNumber = @SQPart",
+            return Single<OrderDocQDTEntity>("SELECT strDesc AS PartDesc, strStockUnit AS Unit, ISNULL(decLastPPUnit, 0) AS Cost, (SELECT TOP 1 x.strLocName FROM tblInvExt x WHERE x.strPartNumber = tblInv.strPartNumber AND x.bitDefault = 1) AS Location, strVendName AS VendName, strField1 AS InvField1, strField2 AS InvField2, strField3 AS InvField3, strField4 AS InvField4, strField5 AS InvField5, strField6 AS InvField6 FROM tblInv WHERE strPartNumber = @SQPart",
                 new { SQPart = partNumber });
         }
 

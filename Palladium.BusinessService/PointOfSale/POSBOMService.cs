@@ -59,7 +59,7 @@ namespace Palladium.BusinessService.PointOfSale
         /// <summary>The item (by number or bar code) at its own location, or null.</summary>
         public InvEntity GetInventoryDataForBOM(string partNumber)
         {
-            return Single<InvEntity>("SELECT strPartNumber AS PartNumber, strDesc AS [Desc], strLocName AS Location, ISNULL(bitInvSerialType, 0) AS IsSerialType, ISNULL(strUnitOfMeasure, strStockUnit) AS UnitOfMeasure FROM tblInv " +
+            return Single<InvEntity>("SELECT strPartNumber AS PartNumber, strDesc AS [Desc], (SELECT TOP 1 x.strLocName FROM tblInvExt x WHERE x.strPartNumber = tblInv.strPartNumber AND x.bitDefault = 1) AS Location, ISNULL(bitInvSerialType, 0) AS IsSerialType, ISNULL(strUnitOfMeasure, strStockUnit) AS UnitOfMeasure FROM tblInv " +
                 "WHERE strPartNumber = @SQPart OR strBarCode = @SQPart", new { SQPart = partNumber });
         }
 

@@ -5,7 +5,7 @@ Partial Public Class frmInvWorkOrders
     ''' <summary>
     ''' Records the work order as LoadDocument reads it back: the header in tblInvWorkOrder (a new
     ''' order under the next lngIWONumber), each line a job in tblProductionSchedule (a TMP line takes
-    ''' the next lngPSNumber, its components follow it; a closed, hidden line is cleared) and the
+    ''' the next lngPSNumber, its components follow it; a picked job joins the order; a closed, hidden line is cleared) and the
     ''' components in tblProductionScheduleDT, then tblInvManufactured for each job, in one transaction.
     ''' </summary>
     Private Sub FileRecord()
@@ -65,9 +65,10 @@ Partial Public Class frmInvWorkOrders
                     cmd.Parameters.AddWithValue("@SQstrOrdDocID", CStr(flxWO(i, 1)))
                     cmd.Parameters.AddWithValue("@SQstrUserName", PL_oCurrentUser.UserName)
                 Else
-                    cmd = New SqlCommand("UPDATE tblProductionSchedule SET strInvWCCode = @SQstrInvWCCode, decReqQty = @SQdecReqQty, strLocName = @SQstrLocName, " _
+                    cmd = New SqlCommand("UPDATE tblProductionSchedule SET strInvWODocID = @SQstrInvWODocID, strInvWCCode = @SQstrInvWCCode, decReqQty = @SQdecReqQty, strLocName = @SQstrLocName, " _
                         & "dteDueDate = @SQdteDueDate, strNotes = @SQstrNotes, bitCleared = @SQbitCleared WHERE strProdNumber = @SQstrProdNumber AND blnCompleted = 0", cn, trans)
                     cmd.Parameters.AddWithValue("@SQbitCleared", blnCleared)
+                    cmd.Parameters.AddWithValue("@SQstrInvWODocID", txtDocNumber.Text)
                 End If
                 cmd.Parameters.AddWithValue("@SQstrProdNumber", strJob)
                 cmd.Parameters.AddWithValue("@SQstrInvWCCode", IIf(CStr(flxWO(i, 8)) = "", DBNull.Value, CStr(flxWO(i, 8))))

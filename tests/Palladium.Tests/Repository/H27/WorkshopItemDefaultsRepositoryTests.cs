@@ -16,9 +16,9 @@ namespace Palladium.Tests.Repository.H27
             using (var cn = new SqlConnection(RepositoryDatabase.Open(server)))
             using (var cmd = new SqlCommand(
                 "INSERT INTO tblCoOpts (intGPCalcLPP, intGPCalcInvLevel) VALUES (1, 0);" +
-                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strLocName, decLastPPUnit, bitDimProSales, bitRequireApproval) VALUES ('PUMP', 'Pump', 11, 'SHOP', 40, 1, 1), ('OIL', 'Oil', 1, 'SHOP', 5, 0, 0);" +
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, decLastPPUnit, bitDimProSales, bitRequireApproval) VALUES ('PUMP', 'Pump', 11, 40, 1, 1), ('OIL', 'Oil', 1, 5, 0, 0);" +
                 "INSERT INTO tblInvPrice (strPartNumber, strPricelist, decSelling, uidPriceBasedID) VALUES ('PUMP', 'REGULAR', 99, '00000000-0000-0000-0000-000000000000'), ('PUMP', 'TRADE', 80, '00000000-0000-0000-0000-000000000000');" +
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, decAvail) VALUES ('PUMP', 'SHOP', 3), ('PUMP', 'YARD', 7);" +
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decAvail, bitDefault) VALUES ('PUMP', 'SHOP', 3, 1), ('PUMP', 'YARD', 7, 0);" +
                 "INSERT INTO tblInvItemTax (strPartNumber, bitOverrideTax, strOverridingTaxCode) VALUES ('PUMP', 1, 'Z')", cn))
             {
                 cn.Open();

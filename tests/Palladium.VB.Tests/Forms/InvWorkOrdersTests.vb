@@ -1,0 +1,86 @@
+' 001's inventory works orders (frmInvWorkOrders, which only the inventory production schedule
+' frmInvProductionSchedule opens, and nothing in 001 opens that): an open production job is picked
+' through frmInvWorkOrdersPicker and the order recorded under the next WO number; the schedule's
+' works-order view then opens the order again with its job and components, against the sample
+' company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class InvWorkOrdersTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub AWorksOrderRecordedWithAPickedJobOpensAgainFromTheProductionSchedule()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "UPDATE tblLastIDs SET lngIWONumber = 4, lngPSNumber = 7",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive, strBOMNotes) VALUES ('TABLE', 'Table', 1, 'Each', 0, 'Glue first'), ('LEG', 'Table leg', 1, 'Each', 0, '')",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAvail, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 0, 0, 0, 0, 1), ('LEG', 'MAIN', 20, 100, 20, 0, 1)",
+                "INSERT INTO tblProductionSchedule (strProdNumber, strPartNumber, decReqQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, decManQty, bitCleared, dteSystemDate, strUserName) VALUES ('PS-000000007', 'TABLE', 3, 'MAIN', '2026-06-10', '2026-06-20', 0, 0, 0, 0, '2026-06-01', 'Administrator')",
+                "INSERT INTO tblProductionScheduleDT (strPartNumber, strLocName, decReqQty, strProdNumber) VALUES ('LEG', 'MAIN', 12, 'PS-000000007')")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim strDoc As String = Nothing, strPicked As String = Nothing, strReloaded As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmInvWorkOrders
+                                        frm.Show()
+                                        frm.txtReference.Text = "Order 7"
+                                        frm.btnJobs.PerformClick()
+                                        frm.btnRecord.PerformClick()
+                                        strDoc = frm.txtDocNumber.Text
+                                    End Using
+                                    Using sched As New frmInvProductionSchedule
+                                        sched.Show()
+                                        sched.cboJobFilter.SelectedIndex = 3 ' All Works Orders
+                                        Dim row As DataRow = sched.DsProductionScheduleCalendar1.tblProductionSchedule.Rows.Cast(Of DataRow)().Single()
+                                        ' The user opens the order's appointment, as the schedule shows it.
+                                        GetType(frmInvProductionSchedule).GetMethod("C1Schedule1_BeforeAppointmentShow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(sched,
+                                            {sched.C1Schedule1, New C1.C1Schedule.CancelAppointmentEventArgs(New C1.C1Schedule.Appointment With {.Body = row("strProdNumber")})})
+                                        Using wo As frmInvWorkOrders = Application.OpenForms.OfType(Of frmInvWorkOrders)().Single()
+                                            strReloaded = String.Format("{0}|{1}|{2}|{3}|{4:0.##}|{5:yyyy-MM-dd}|{6}|{7}|{8:0.##}", wo.txtDocNumber.Text, wo.txtReference.Text, wo.flxWO(1, 0), wo.flxWO(1, 5), wo.flxWO(1, 9), wo.flxWO(1, 2), wo.flxWO.Rows.Count, wo.flxComponent(1, 1), wo.flxComponent(1, 4))
+                                        End Using
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim pick = TryCast(dlg, frmInvWorkOrdersPicker)
+                                    If pick Is Nothing OrElse strPicked IsNot Nothing Then Return False
+                                    strPicked = String.Join(";", pick.lvwDocs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                                    pick.lvwDocs.Items(0).Checked = True
+                                    pick.OK_Button.PerformClick()
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Assert.Equal("PS-000000007", strPicked)
+            Assert.Equal("WO-000000005", strDoc)
+            Assert.Equal("WO-000000005|Order 7|PS-000000007|TABLE|3|2026-06-20|2|LEG|12", strReloaded)
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT W.strReference + '|' + P.strInvWODocID + '|' + CAST((SELECT lngIWONumber FROM tblLastIDs) AS nvarchar(20)) FROM tblInvWorkOrder W INNER JOIN tblProductionSchedule P ON P.strInvWODocID = W.strInvWODocID", cn)
+                    Assert.Equal("Order 7|WO-000000005|5", CStr(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
