@@ -81,6 +81,52 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub CompletingAWorksOrdersLastOpenJobFromTheScheduleClearsTheOrder()
+            ' WO1's second job is made; its first job, opened from the schedule's open jobs, is completed.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive) VALUES ('TABLE', 'Table', 1, 'Each', 0)",
+                "INSERT INTO tblInvWorkOrder (strInvWODocID, dteSystemDate, dteJournalDate, dteStartDate, dteDueDate, strUserName, strReference, strNotes, bitCleared) VALUES ('WO1', '2026-06-01', '2026-06-01', '2026-06-10', '2026-06-20', 'Administrator', '', '', 0)",
+                "INSERT INTO tblProductionSchedule (strProdNumber, strInvWODocID, strPartNumber, decReqQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, decManQty, dteCompletedDate, bitCleared, dteSystemDate, strUserName) VALUES " &
+                    "('PS1', 'WO1', 'TABLE', 3, 'MAIN', '2026-06-10', '2026-06-20', 0, 0, 0, NULL, 0, '2026-06-01', 'Administrator'), ('PS2', 'WO1', 'TABLE', 2, 'MAIN', '2026-06-10', '2026-06-20', 0, 1, 2, '2026-06-12', 0, '2026-06-01', 'Administrator')")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim strOpen As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using sched As New frmInvProductionSchedule
+                                        sched.Show()
+                                        sched.cboJobFilter.SelectedIndex = 1 ' Open Jobs
+                                        Dim row As DataRow = sched.DsProductionScheduleCalendar1.tblProductionSchedule.Rows.Cast(Of DataRow)().Single()
+                                        strOpen = CStr(row("strProdNumber"))
+                                        GetType(frmInvProductionSchedule).GetMethod("C1Schedule1_BeforeAppointmentShow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(sched,
+                                            {sched.C1Schedule1, New C1.C1Schedule.CancelAppointmentEventArgs(New C1.C1Schedule.Appointment With {.Body = row("strProdNumber")})})
+                                        Using job As frmInvProductionJob = Application.OpenForms.OfType(Of frmInvProductionJob)().Single()
+                                            job.chkManufactureComplete.Checked = True
+                                            job.nudManufacturedQty.Value = 3
+                                            job.btnRecord.PerformClick()
+                                            Assert.False(job.btnRecord.Enabled)
+                                        End Using
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Assert.Equal("PS1", strOpen)
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT CAST(P.blnCompleted AS int) * 100 + CAST(P.decManQty AS int) * 10 + CAST(W.bitCleared AS int) FROM tblProductionSchedule P INNER JOIN tblInvWorkOrder W ON W.strInvWODocID = P.strInvWODocID WHERE P.strProdNumber = 'PS1'", cn)
+                    Assert.Equal(131, CInt(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
