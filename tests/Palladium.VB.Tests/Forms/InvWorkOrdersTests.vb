@@ -1,7 +1,7 @@
 ' 001's inventory works orders (frmInvWorkOrders, which only the inventory production schedule
 ' frmInvProductionSchedule opens, and nothing in 001 opens that): an open production job is picked
-' through frmInvWorkOrdersPicker and the order recorded under the next WO number; the schedule's
-' works-order view then opens the order again with its job and components, against the sample
+' through frmInvWorkOrdersPicker and the order recorded under the next WO number, picked again and
+' opened; the schedule's works-order view opens it with its job and components, against the sample
 ' company (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
@@ -36,7 +36,8 @@ Namespace Forms
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
 
-            Dim strDoc As String = Nothing, strPicked As String = Nothing, strReloaded As String = Nothing
+            Dim strDoc As String = Nothing, strOpened As String = Nothing, strReloaded As String = Nothing
+            Dim lstPicked As New List(Of String)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -46,6 +47,8 @@ Namespace Forms
                                         frm.btnJobs.PerformClick()
                                         frm.btnRecord.PerformClick()
                                         strDoc = frm.txtDocNumber.Text
+                                        frm.btnOpen.PerformClick() ' the recorded order, picked again
+                                        strOpened = frm.txtDocNumber.Text & "|" & CStr(frm.flxWO(1, 0))
                                     End Using
                                     Using sched As New frmInvProductionSchedule
                                         sched.Show()
@@ -61,8 +64,9 @@ Namespace Forms
                                 End Sub,
                                 Function(dlg)
                                     Dim pick = TryCast(dlg, frmInvWorkOrdersPicker)
-                                    If pick Is Nothing OrElse strPicked IsNot Nothing Then Return False
-                                    strPicked = String.Join(";", pick.lvwDocs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                                    If pick Is Nothing OrElse lstPicked.Count = 2 Then Return False
+                                    ' First the open jobs to add, then the works orders with their job count.
+                                    lstPicked.Add(String.Join(";", pick.lvwDocs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & i.SubItems(6).Text)))
                                     pick.lvwDocs.Items(0).Checked = True
                                     pick.OK_Button.PerformClick()
                                     Return True
@@ -70,8 +74,9 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
 
-            Assert.Equal("PS-000000007", strPicked)
+            Assert.Equal({"PS-000000007|3.0000", "WO-000000005|1"}, lstPicked.ToArray())
             Assert.Equal("WO-000000005", strDoc)
+            Assert.Equal("WO-000000005|PS-000000007", strOpened)
             Assert.Equal("WO-000000005|Order 7|PS-000000007|TABLE|3|2026-06-20|2|LEG|12", strReloaded)
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
