@@ -127,6 +127,17 @@ Partial Friend Class frmPurchases
         flxPurchases.AllowDelete = True
     End Sub
 
+    ''' <summary>
+    ''' The Order Form button and menu item, which no handler started: frmPurchasesOrder lists the
+    ''' location's stock items and copies the lines given an order quantity onto this document,
+    ''' at the vendor's own price when the vendor is foreign.
+    ''' </summary>
+    Private Sub mnuPurchaseOrderForm_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPurchaseOrderForm.Click, btnOrderForm.Click
+        Using frm As New frmPurchasesOrder(Me, IsForeignDocument())
+            frm.ShowDialog(Me)
+        End Using
+    End Sub
+
     ''' <summary>The vendor's name for the document's vendor number (vendorName).</summary>
     Private Sub GetVendorDescription()
         Try
