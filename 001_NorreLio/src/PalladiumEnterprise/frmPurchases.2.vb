@@ -266,7 +266,7 @@ Partial Friend Class frmPurchases
 
     End Sub
 
-    Private Sub mnuFileOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileOpen.Click
+    Private Sub mnuFileOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileOpen.Click, btnOpen.Click
         ' Opening is cancelled when ClearForm returns False.
         If ClearForm(False, True) = False Then Exit Sub
 

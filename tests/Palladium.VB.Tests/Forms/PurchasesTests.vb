@@ -214,10 +214,17 @@ Namespace Forms
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 Using pi As New frmPurchases(frmPurchases.PurchaseType.PurchaseInvoice, False)
-                    DialogPlay.Play(Sub()
-                                        pi.Show()
-                                        pi.LoadPI("PI-000000001")
-                                    End Sub, Function(dlg) False)
+                    ' The invoice reopened with the Open button, picked in the document picker.
+                    DialogPlay.Play(Sub() pi.Show(), Function(dlg) False)
+                    DialogPlay.Play(Sub() pi.btnOpen.PerformClick(),
+                        Function(dlg)
+                            Dim picker = TryCast(dlg, frmPurchasesDocPicker)
+                            If picker Is Nothing Then Return False
+                            picker.lvwPurchDocs.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(3).Text = "PI-000000001").Selected = True
+                            picker.OK_Button.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Equal("PI-000000001|Acme Supplies", pi.txtDocNumber.Text & "|" & pi.txtVendNumber.Text)
                     DialogPlay.Play(Sub() pi.btnCredit.PerformClick(), Function(dlg) False)
                     pi.txtVendInvNo.Text = "ACME-7R"
                     pi.cboPayment.SelectedItem = "Account"
