@@ -329,7 +329,7 @@ Namespace Reports
                 mSystemVariables.oCurrencyFormat = New clCurrencyFormat
                 Try
                     Dim strListed() As String = Nothing
-                    Using frm = Run(Of frmRptCustMLM, frmRptCustMLMSetup)(Sub(s) strListed = s.lvwNames.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(3).Text).ToArray(), "Load report failed. The report resource NorreLio.PalladiumEnterprise.crCustMLM.rpt is not in App.")
+                    Using frm = Run(Of frmRptCustMLM, frmRptCustMLMSetup)(Sub(s) strListed = s.lvwNames.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & " " & i.SubItems(3).Text).ToArray(), "Load report failed. The report resource NorreLio.PalladiumEnterprise.crCustMLM.rpt is not in Palladium Enterprise.")
                         Assert.Equal({"Blue Bay Traders 25.0000"}, strListed)
                     End Using
                 Finally
