@@ -40,12 +40,17 @@ Partial Public Class frmSalesImportExport
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Try
             Select Case cboType.Text
-                Case "Invoices (Recurring)" : CheckINRecurring()
+                Case "Invoices (Recurring)"
+                    ' The check reads through the open connection, as LoadINRecurring opens it.
+                    If cn.State <> ConnectionState.Open Then cn.Open()
+                    CheckINRecurring()
                 Case "Orders (Game Template)" : ImportSOGame()
                 Case "Quotes (Standard Template)" : ImportSQStandard()
             End Select
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
     End Sub
 

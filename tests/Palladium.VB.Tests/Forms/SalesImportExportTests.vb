@@ -75,6 +75,55 @@ Namespace Forms
             End Try
         End Sub
 
+        <Fact>
+        Public Sub RecurringInvoiceRowIsCheckedAgainOnImport()
+            SalesTests.StockedCompany(server)
+            Dim strHeaders As String = "strREName dteLastProcDate strCustAcct strCustName strSoldTo strShipTo strReference decSubTotal decVAT decTotal decDiscPerc decDiscAmt strAddInfo strPaidBy intAccount strNotes intLineNo strPartNumber strPartDesc strLocation decQty strUnit decPriceEaInc strTaxCode decLineTaxAmt decLineTotInc decLineDiscPerc decLineDiscAmt " &
+                String.Join(" ", Enumerable.Range(1, 6).Select(Function(i) "strInvField" & i)) & " " & String.Join(" ", Enumerable.Range(1, 12).Select(Function(i) "strLineField" & i)) & " strSalesName"
+            Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "recurring" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Using book As New XLWorkbook()
+                Dim ws = book.AddWorksheet("Recurring")
+                For Each cell In strHeaders.Split(" "c).Select(Function(h, i) New With {h, i})
+                    ws.Cell(1, cell.i + 1).Value = cell.h
+                Next
+                ' Blue Bay's monthly entry: two widgets at 20.00 from the main store, standard rate, paid in cash.
+                For Each cell In New Object() {"Monthly", "2026/06/01", "Blue Bay Traders", "", "Blue Bay Traders", "12 Harbour Street", "R1", 40, 6, 46, 0, 0, "", "Cash", 0, "", 1, "WIDGET", "Widget", "MAIN", 2, "Each", 20, "S", 6, 40, 0, 0}.Select(Function(v, i) New With {v, i})
+                    ws.Cell(2, cell.i + 1).Value = XLCellValue.FromObject(cell.v)
+                Next
+                book.SaveAs(strFile)
+            End Using
+            Dim strRefused As String = Nothing
+            Try
+                Using frm As New frmSalesImportExport
+                    DialogPlay.Play(Sub() frm.Show(), Function(dlg) False)
+                    frm.cboType.SelectedIndex = frm.cboType.Items.IndexOf("Invoices (Recurring)")
+                    DialogPlay.Play(Sub() frm.btnLoadFile.PerformClick(),
+                        Function(dlg)
+                            Dim name = AllControls(dlg).Where(Function(c) c.GetType() Is GetType(ComboBox)).LastOrDefault() ' File name:
+                            Dim open = AllControls(dlg).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open")
+                            If name Is Nothing OrElse open Is Nothing Then Return False
+                            name.Text = strFile
+                            open.PerformClick()
+                            Return True
+                        End Function)
+                    ' Loaded and checked: the customer's description is filled in.
+                    Assert.Equal("Monthly|Blue Bay Traders|Blue Bay Traders", String.Join("|", {1, 3, 4}.Select(Function(c) CStr(frm.flxImportExport(1, c)))))
+                    ' The customer changed in the grid to one the company lacks: Import's check refuses the row.
+                    frm.flxImportExport(1, 3) = "Nobody Ltd"
+                    DialogPlay.Play(Sub() frm.btnImport.PerformClick(),
+                        Function(dlg)
+                            If TypeOf dlg IsNot frmErrorDialog Then Return False
+                            strRefused = DirectCast(dlg, frmErrorDialog).lblErrorMessage.Text
+                            dlg.DialogResult = DialogResult.Cancel
+                            Return True
+                        End Function)
+                End Using
+            Finally
+                IO.File.Delete(strFile)
+            End Try
+            Assert.Equal("Line: 1: Customer Number Doesn't Exist (Nobody Ltd)", strRefused)
+        End Sub
+
         Private Shared Function AllControls(ByVal ctl As Control) As IEnumerable(Of Control)
             Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
         End Function
