@@ -369,6 +369,9 @@ namespace DevExpress.Xpf.Grid
     [ContentProperty("Columns")]
     public class GridControl : DataControlBase
     {
+        /// <summary>A new grid shows its data in a TableView until another view is given.</summary>
+        public GridControl() { View = new TableView(); }
+
         public bool ShowBorder { get; set; } = true;
         public DataControlDetailDescriptor DetailDescriptor { get; set; }
         public ContextMenu GridContextMenu { get; set; }

@@ -37,7 +37,11 @@ namespace System.Windows.Input
     {
     }
 
-    public delegate void KeyEventHandler(object sender, EventArgs e);
+    public class KeyEventArgs : global::System.Windows.RoutedEventArgs
+    {
+    }
+
+    public delegate void KeyEventHandler(object sender, KeyEventArgs e);
 
     public class KeyGesture : global::System.Windows.Input.InputGesture
     {

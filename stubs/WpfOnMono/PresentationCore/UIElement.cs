@@ -7,6 +7,10 @@ namespace System.Windows
     {
         public bool IsEnabled { get; set; } = true;
         public Visibility Visibility { get; set; }
+
+        // Nothing is shown here, so these are never raised; a hosted control's handlers are kept.
+        public event Input.KeyEventHandler PreviewKeyDown;
+        public event EventHandler LayoutUpdated;
     }
 }
 

@@ -12,8 +12,9 @@ namespace System.Windows
     {
         public static readonly RoutedEvent LoadedEvent = new RoutedEvent("Loaded");
 
-        // Nothing is shown here, so Loaded is never raised; a hosted control's handler is kept.
+        // Nothing is shown here, so Loaded and Unloaded are never raised; a hosted control's handlers are kept.
         public event RoutedEventHandler Loaded;
+        public event RoutedEventHandler Unloaded;
 
         public object DataContext { get; set; }
         public double Width { get; set; }

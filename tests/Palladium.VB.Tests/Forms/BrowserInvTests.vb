@@ -1,6 +1,7 @@
 ' 001's inventory browser (frmBrowserInv, the Inventory and Summary panels' item): an item picked
-' in the browser's item lookup shows its stock by location and its stock movements, against the
-' sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+' in the browser's item lookup shows its stock by location and its stock movements, and the panel
+' item opens on the item picked in the item picker (frmInvPickerNew), against the sample company
+' (CreateDB + InstallCompany) on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -64,6 +65,50 @@ Namespace Forms
             End Using
             Assert.Equal("MAIN 5.00 4.00 50.00", strStock)
             Assert.Equal("IAJ-000000001 Adjustment 5.00 50.00", strMoves)
+        End Sub
+
+        <Fact>
+        Public Sub ThePanelItemOpensOnTheItemPickedInTheItemPicker()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Call New SqlCommand("UPDATE tblInv SET strAcctSet = '', strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'", cn).ExecuteNonQuery() ' as the item card saves it
+            End Using
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .InvShowItemCost = True}
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteSessionDate = Date.Today
+            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
+            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+
+            Dim strPicked As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_Inventory
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Browser").Tag))
+                                    End Using
+                                    Using frm As frmBrowserInv = Application.OpenForms.OfType(Of frmBrowserInv)().Single()
+                                        strPicked = frm.txtNumber.Text & " " & frm.txtDescription.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim picker = TryCast(dlg, frmInvPickerNew)
+                                    If picker Is Nothing Then Return False
+                                    ' The list comes in once the picker's refresh has run.
+                                    Dim grid = picker.pnlInventory.Controls.OfType(Of Global.Palladium.Controls.WinPickerControl)().SingleOrDefault()
+                                    If grid Is Nothing OrElse grid.thisView.RowCount = 0 Then Return True
+                                    grid.thisView.FocusedRowHandle = Enumerable.Range(0, grid.thisView.RowCount).Single(Function(r) CStr(grid.thisView.GetRowCellValue(r, "strPartNumber")) = "WIDGET")
+                                    picker.OK_Button.PerformClick()
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("WIDGET Widget", strPicked)
         End Sub
 
     End Class
