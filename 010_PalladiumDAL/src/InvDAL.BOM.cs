@@ -156,6 +156,18 @@ namespace Palladium.DAL
         {
             return string.Equals(this.strPartNumber, strPartNumber, comparisonType);
         }
+
+        /// <summary>The assembly form's match of a bin row to its line's bin id.</summary>
+        public bool Equals(long lngBinId)
+        {
+            return this.lngBinId == lngBinId;
+        }
+
+        /// <summary>The assembly form's match of a bin row to its line's bin, as the line's grid keeps it: the bin code, or the bin id as text.</summary>
+        public bool Equals(string strBin)
+        {
+            return strBinCode == strBin || lngBinId.ToString() == strBin;
+        }
     }
 
     /// <summary>

@@ -31,13 +31,13 @@ Namespace Forms
             batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
             batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("UPDATE tblAccounts SET bitLinkAssCosts = 1, bitIsLinkedAccount = 1 WHERE intGLNumber = '6000'") ' the sample company links no assembly costs account
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)")
-            ' Each item's stock sits in bin M1, which each line takes without the bin picker. The
-            ' assembled line's bin is the one whose available quantity equals the line's (1).
-            For Each item As String() In {New String() {"LEG", "10", "25"}, New String() {"TOP", "5", "50"}, New String() {"TABLE", "1", "20"}}
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'L1', 'Legs', 0), ('MAIN', 'T1', 'Tops', 0), ('MAIN', 'A1', 'Tables', 0)")
+            ' Each item's stock sits in a bin of its own, which its line takes without the bin
+            ' picker. The assembled line's bin is the one whose available quantity equals the line's (1).
+            For Each item As String() In {New String() {"LEG", "10", "25", "1"}, New String() {"TOP", "5", "50", "2"}, New String() {"TABLE", "1", "20", "3"}}
                 batches.Add(String.Format("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('{0}', '{0}', 1, 'STOCK', 'Each', 1, 0, {1}, {1}, {2})", item))
                 batches.Add(String.Format("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('{0}', 'MAIN', 'STOCK', {1}, 0, {1}, 0, {2}, 0, 1)", item))
-                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('{0}', 'MAIN', 1, {1}, 0, {1}, 1, 1)", item))
+                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('{0}', 'MAIN', {3}, {1}, 0, {1}, 1, 1)", item))
             Next
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
@@ -60,6 +60,7 @@ Namespace Forms
                                 End Using
                                 Using frm As frmInvAssembly = Application.OpenForms.OfType(Of frmInvAssembly)().Single()
                                     Edit(frm.flxComponent, 1, 0, "LEG")
+                                    Edit(frm.flxComponent, 1, 6, "4")
                                     Edit(frm.flxComponent, 2, 0, "TOP")
                                     Edit(frm.flxAssembly, 1, 0, "TABLE")
                                     frm.btnRecord.PerformClick()
@@ -83,9 +84,9 @@ Namespace Forms
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
-                ' One of each component out at its average cost (2.50 and 10.00); the table in at their 12.50.
-                Assert.Equal({"LEG 9.0000 22.5000", "TOP 4.0000 40.0000", "TABLE 2.0000 32.5000"}, {"LEG", "TOP", "TABLE"}.Select(Function(p) value("SELECT strPartNumber + ' ' + CAST(decOnHand AS varchar) + ' ' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = '" & p & "'")))
-                Assert.Equal("1|12.50|12.50", value("SELECT CAST(COUNT(DISTINCT lngJourID) AS varchar) + '|' + CAST(CAST(SUM(decDebits) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
+                ' Four legs and a top out at their average cost (2.50 and 10.00); the table in at their 20.00.
+                Assert.Equal({"LEG 6.0000 15.0000", "TOP 4.0000 40.0000", "TABLE 2.0000 40.0000"}, {"LEG", "TOP", "TABLE"}.Select(Function(p) value("SELECT strPartNumber + ' ' + CAST(decOnHand AS varchar) + ' ' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = '" & p & "'")))
+                Assert.Equal("1|20.00|20.00", value("SELECT CAST(COUNT(DISTINCT lngJourID) AS varchar) + '|' + CAST(CAST(SUM(decDebits) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
                 Assert.Equal(strNumber & "|3", value("SELECT d.strAsmDocID + '|' + CAST(COUNT(*) AS varchar) FROM tblInvAsmDoc d INNER JOIN tblInvAsmDocDT l ON l.strAsmDocID = d.strAsmDocID GROUP BY d.strAsmDocID"))
             End Using
         End Sub
