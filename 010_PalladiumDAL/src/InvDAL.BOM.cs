@@ -134,8 +134,8 @@ namespace Palladium.DAL
         /// <summary>The delivery advice's name for the default flag (bitDefault).</summary>
         public bool chrIsDefault { get { return bitDefault; } set { bitDefault = value; } }
 
-        /// <summary>The adjustment form's name for the quantity taken from this bin (decIssueQty).</summary>
-        public decimal decQty { get { return decIssueQty; } set { decIssueQty = value; } }
+        /// <summary>The adjustment and repacking forms' name for the quantity available in this bin (decAvail), which they match a line's quantity against, as the assembly form matches decAvail.</summary>
+        public decimal decQty { get { return decAvail; } set { decAvail = value; } }
 
         /// <summary>The adjustment form's name for the document line (intRowId).</summary>
         public int RowID { get { return intRowId; } set { intRowId = value; } }

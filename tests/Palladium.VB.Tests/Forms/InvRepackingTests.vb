@@ -1,0 +1,99 @@
+' 001's repacking (frmInvRepacking, the Inventory panel's Repacking item): the original item typed
+' into its grid leaves stock at its average cost and the repackaged item typed into theirs comes in,
+' its quantity and cost taken from the weight and cost left over, under one balanced journal,
+' against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in.
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Settings
+Imports Xunit
+
+Namespace Forms
+
+    <Collection("VBSqlServer")>
+    Public Class InvRepackingTests
+        Private ReadOnly server As SqlServerFixture
+
+        Public Sub New(ByVal server As SqlServerFixture)
+            Me.server = server
+        End Sub
+
+        <Fact>
+        Public Sub ABoxRepackedIntoUnitsLeavesAndComesInUnderOneJournal()
+            Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
+                dir = dir.Parent
+            Loop
+            Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
+            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
+            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'B1', 'Boxes', 0), ('MAIN', 'U1', 'Units', 0)")
+            ' The last box (24 kg, 24.00) sits in B1: the original line takes the bin whose available
+            ' quantity equals its own (1) without the bin picker; the units' (1 kg) line takes U1.
+            For Each item As String() In {New String() {"BOX", "1", "24", "1", "24"}, New String() {"UNIT", "0", "0", "2", "1"}}
+                batches.Add(String.Format("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, decLastPPUnit, decMass, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('{0}', '{0}', 1, 'STOCK', 'Each', 1, {4}, {4}, 0, {1}, {1}, {2})", item))
+                batches.Add(String.Format("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('{0}', 'MAIN', 'STOCK', {1}, 0, {1}, 0, {2}, 0, 1)", item))
+                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('{0}', 'MAIN', {3}, {1}, 0, {1}, 1, 1)", item))
+            Next
+            Dim strCompany As String = server.CreateCompany(batches.ToArray())
+            mSysVariables.PL_CurrentConnectionString = strCompany
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.cn = New SqlConnection(strCompany)
+            mSystemVariables.PL_HomeCurrencyCode = "ZAR"
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearBegan = #1/1/2026#
+            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
+
+            Dim lstMessages As New List(Of String)
+            Dim strNumber As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Repacking").Tag))
+                                End Using
+                                Using frm As frmInvRepacking = Application.OpenForms.OfType(Of frmInvRepacking)().Single()
+                                    Edit(frm.flxOriginalIItems, 1, 1, "BOX")
+                                    Edit(frm.flxRepackagedItems, 1, 1, "UNIT")
+                                    frm.btnRecord.PerformClick()
+                                    strNumber = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                If TypeOf dlg Is frmErrorDialog Then
+                                    lstMessages.Add(dlg.Controls.Find("lblErrorMessage", True)(0).Text)
+                                ElseIf dlg.GetType().Name = "MessageBoxForm" Then
+                                    lstMessages.Add(dlg.Text)
+                                Else
+                                    Return False
+                                End If
+                                dlg.Close()
+                                Return True
+                            End Function)
+            Assert.Empty(lstMessages)
+            Assert.NotEqual("", strNumber)
+
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Dim value = Function(strSql As String) CStr(New SqlCommand(strSql, cn).ExecuteScalar())
+                Assert.Equal({"BOX 0.0000 0.0000", "UNIT 24.0000 24.0000"}, {"BOX", "UNIT"}.Select(Function(p) value("SELECT strPartNumber + ' ' + CAST(decOnHand AS varchar) + ' ' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = '" & p & "'")))
+                Assert.Equal("1|24.00|24.00", value("SELECT CAST(COUNT(DISTINCT lngJourID) AS varchar) + '|' + CAST(CAST(SUM(decDebits) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
+                Assert.Equal(strNumber & "|2", value("SELECT d.strRepackDocID + '|' + CAST(COUNT(*) AS varchar) FROM tblInvRepackDoc d INNER JOIN tblInvRepackDocDT l ON l.strRepackDocID = d.strRepackDocID GROUP BY d.strRepackDocID"))
+            End Using
+        End Sub
+
+        ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
+        Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
+            Assert.True(flx.StartEditing(row, col))
+            flx.Editor.Text = strValue
+            flx.FinishEditing(False)
+        End Sub
+
+    End Class
+
+End Namespace
