@@ -134,8 +134,8 @@ namespace Palladium.DAL
         /// <summary>The delivery advice's name for the default flag (bitDefault).</summary>
         public bool chrIsDefault { get { return bitDefault; } set { bitDefault = value; } }
 
-        /// <summary>The adjustment form's name for the quantity taken from this bin (decIssueQty).</summary>
-        public decimal decQty { get { return decIssueQty; } set { decIssueQty = value; } }
+        /// <summary>The adjustment and repacking forms' name for the quantity available in this bin (decAvail), which they match a line's quantity against, as the assembly form matches decAvail.</summary>
+        public decimal decQty { get { return decAvail; } set { decAvail = value; } }
 
         /// <summary>The adjustment form's name for the document line (intRowId).</summary>
         public int RowID { get { return intRowId; } set { intRowId = value; } }
@@ -155,6 +155,18 @@ namespace Palladium.DAL
         public bool Equals(string strPartNumber, System.StringComparison comparisonType)
         {
             return string.Equals(this.strPartNumber, strPartNumber, comparisonType);
+        }
+
+        /// <summary>The assembly form's match of a bin row to its line's bin id.</summary>
+        public bool Equals(long lngBinId)
+        {
+            return this.lngBinId == lngBinId;
+        }
+
+        /// <summary>The assembly form's match of a bin row to its line's bin, as the line's grid keeps it: the bin code, or the bin id as text.</summary>
+        public bool Equals(string strBin)
+        {
+            return strBinCode == strBin || lngBinId.ToString() == strBin;
         }
     }
 
