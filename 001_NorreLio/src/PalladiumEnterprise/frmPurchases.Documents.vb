@@ -44,5 +44,40 @@ Partial Friend Class frmPurchases
         End If
         Return strType & strNextDoc & lngNumber
     End Function
+
+    ''' <summary>
+    ''' Takes a freehand quote's lines for this form's vendor (frmSalesQuote's Convert AP through
+    ''' clWPFOptions.OpenConvertAPFromFreehandQuotes: tblOrderDocQDT's lines whose strVendName is
+    ''' strFQVendNumber) onto a new document of the form's type, as LoadDocumentReOrder takes a
+    ''' reorder's: the vendor's settings and tax code, each line at the quote's cost (the vendor's
+    ''' own price when its currency differs from the customer's), the item's buy and stock units,
+    ''' then opened for editing through Adjust (its freehand branches) under the next number.
+    ''' </summary>
+    Private Sub LoadFreehandQuoteForConversion(ByVal DocNumber As String)
+        Const Price As String = "CASE WHEN @SQFX = 1 AND V.decPrice IS NOT NULL THEN V.decPrice ELSE Q.decCost END"
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            RetrieveVendorSettings(False)
+            GetVendorDescription()
+            blnDontCalcTotals = True
+            flxPurchases.Rows.Count = 1
+            txtDocNumber.Text = GetNextDocNumber(0)
+            txtARRef.Text = strSalesFQDocNumber
+            txtARCustNumber.Text = strSalesFQCustName
+            LoadDocumentLines("SELECT Q.intLineNo, Q.strPartNumber, Q.strPartDesc, Q.strLocation, Q.decQty AS decBuyQty, Q.decQty * I.decBuyToStock AS decStockQty, " &
+                "Q.decQty * I.decBuyToStock AS decStockQtyRemain, " & Price & " AS decEaIncTax, 0 AS decLineTaxAmt, Q.decQty * " & Price & " AS decLineTotExc, I.intType, " &
+                "I.strBuyUnit, I.strStockUnit, I.decBuyToStock, @SQTaxCode AS strTaxCode FROM tblOrderDocQDT Q INNER JOIN tblInv I ON Q.strPartNumber = I.strPartNumber " &
+                "LEFT JOIN tblInvVend V ON Q.strPartNumber = V.strPartNumber AND Q.strVendName = V.strVendName WHERE Q.strOrdDocID = @SQDocNumber AND Q.strVendName = @SQVend ORDER BY Q.intLineNo",
+                DocNumber, New SqlClient.SqlParameter("@SQVend", strFQVendNumber), New SqlClient.SqlParameter("@SQFX", blnSalesFQCurrencyDiffers), New SqlClient.SqlParameter("@SQTaxCode", strTaxCode))
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+            Exit Sub
+        Finally
+            blnDontCalcTotals = False
+        End Try
+        blnPosted = True
+        mnuEditAdjust_Click(Nothing, EventArgs.Empty)
+        blnAdjustingPO = False : blnAdjustingRQ = False : blnAdjustingInv = False
+    End Sub
 End Class
 End Namespace

@@ -9,9 +9,11 @@ Partial Friend Class frmPurchases
     ''' from tblOrderDocPDT in the grid's positions the conversion loader fills (0 and 60 the line
     ''' number, 1 part, 2 description, 3 location, 4 buy quantity, 7 buy unit, 8 stock quantity,
     ''' 10 unit price, 12 tax code, 13 tax, 14 line total, 15 tax object, 17/18 stock quantity and
-    ''' its remainder, 22 item type), then locks the form as posted.
+    ''' its remainder, 22 item type), then locks the form as posted. The freehand quote that
+    ''' frmSalesQuote's Convert AP hands on (strSalesFQDocNumber) is taken onto a new document.
     ''' </summary>
     Friend Sub LoadDocument(ByVal DocNumber As String)
+        If blnSalesFreehandQuotes AndAlso DocNumber = strSalesFQDocNumber Then LoadFreehandQuoteForConversion(DocNumber) : Exit Sub
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             blnDontCalcTotals = True
@@ -48,9 +50,10 @@ Partial Friend Class frmPurchases
 
     ''' <summary>
     ''' Shows a posted supplier invoice (PI-) or return (DN-) from tblInvoiceDocP and its lines
-    ''' from tblInvoiceDocPDT, as LoadDocument shows an order.
+    ''' from tblInvoiceDocPDT, as LoadDocument shows an order (and takes a freehand quote).
     ''' </summary>
     Friend Sub LoadPI(ByVal DocNumber As String)
+        If blnSalesFreehandQuotes AndAlso DocNumber = strSalesFQDocNumber Then LoadFreehandQuoteForConversion(DocNumber) : Exit Sub
         Dim strFrom As String = ""
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
@@ -97,9 +100,10 @@ Partial Friend Class frmPurchases
     End Sub
 
     ''' <summary>Fills the grid from a line query of either document table.</summary>
-    Private Sub LoadDocumentLines(ByVal SQL As String, ByVal DocNumber As String)
+    Private Sub LoadDocumentLines(ByVal SQL As String, ByVal DocNumber As String, ByVal ParamArray Extra() As SqlParameter)
         Dim cmdLines As New SqlCommand(SQL, cn)
         cmdLines.Parameters.AddWithValue("@SQDocNumber", DocNumber)
+        cmdLines.Parameters.AddRange(Extra)
         Using rdr As SqlDataReader = cmdLines.ExecuteReader()
             While rdr.Read()
                 Dim oRow As C1.Win.C1FlexGrid.Row = flxPurchases.Rows.Add()
@@ -170,9 +174,12 @@ Partial Friend Class frmPurchases
             End With
             AddHeaderParameters(cmdHead)
             cmdHead.ExecuteNonQuery()
-            ' The document fields and foreign totals, which the order's loader reads back.
-            Dim cmdFields As New SqlCommand("UPDATE tblOrderDocP SET decSubTotalF = @SQSubTotalF, decVATF = @SQVATF" & String.Concat(Enumerable.Range(1, 12).Select(Function(f) ", strField" & f & " = @SQField" & f)) & " WHERE strOrdPDocID = @SQDocNumber", cn, trn)
+            ' The document fields, foreign totals and the freehand quote it was taken from, which the
+            ' order's loader reads back.
+            Dim cmdFields As New SqlCommand("UPDATE tblOrderDocP SET decSubTotalF = @SQSubTotalF, decVATF = @SQVATF, strOrdFQDocID = @SQFQDoc, bitFQConvert = @SQFQConvert" & String.Concat(Enumerable.Range(1, 12).Select(Function(f) ", strField" & f & " = @SQField" & f)) & " WHERE strOrdPDocID = @SQDocNumber", cn, trn)
             cmdFields.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
+            cmdFields.Parameters.AddWithValue("@SQFQDoc", If(blnSalesFreehandQuotes, CObj(strSalesFQDocNumber), DBNull.Value))
+            cmdFields.Parameters.AddWithValue("@SQFQConvert", blnSalesFreehandQuotes)
             cmdFields.Parameters.AddWithValue("@SQSubTotalF", If(IsForeignDocument(), nudSubTotal.Value, 0D))
             cmdFields.Parameters.AddWithValue("@SQVATF", If(IsForeignDocument(), nudVAT.Value, 0D))
             For intField As Integer = 1 To 12

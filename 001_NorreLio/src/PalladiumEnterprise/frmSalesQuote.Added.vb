@@ -582,5 +582,30 @@ Partial Public Class frmSalesQuote
         TransferAR(frmSales.SalesType.Invoice)
     End Sub
 
+    ''' <summary>
+    ''' Convert AP: the recorded quote becomes purchase requisitions (PQ), orders (PO) or invoices
+    ''' (PI), one for each supplier on its lines (column 35, its currency check in column 38), as
+    ''' the WPF quote window hands its lines to clWPFOptions.OpenConvertAPFromFreehandQuotes.
+    ''' </summary>
+    Private Sub ConvertAP(ByVal strTransferType As String)
+        Dim lstLines As New List(Of Global.Palladium.Entities.FreehandQuotesEntity)
+        For r As Integer = 1 To flxSales.Rows.Count - 1
+            lstLines.Add(New Global.Palladium.Entities.FreehandQuotesEntity With {.VendName = CStr(flxSales(r, 35)), .IsCurrencyDifferes = CBool(flxSales(r, 38))})
+        Next
+        Call New clWPFOptions().OpenConvertAPFromFreehandQuotes(strTransferType, lstLines, txtDocNumber.Text, txtCustNumber.Text)
+    End Sub
+
+    Private Sub mnuPurchaseQuote_Click(sender As Object, e As EventArgs) Handles mnuPurchaseQuote.Click, mnuFileConvertPQ.Click
+        ConvertAP("PQ")
+    End Sub
+
+    Private Sub mnuPurchaseOrder_Click(sender As Object, e As EventArgs) Handles mnuPurchaseOrder.Click, mnuFileConvertPO.Click
+        ConvertAP("PO")
+    End Sub
+
+    Private Sub mnuPurchaseInvoice_Click(sender As Object, e As EventArgs) Handles mnuPurchaseInvoice.Click, mnuFileConvertPI.Click
+        ConvertAP("PI")
+    End Sub
+
 End Class
 End Namespace

@@ -48,8 +48,11 @@ Namespace Forms
             Return strCompany
         End Function
 
-        ''' <summary>What the customer picker's OK leads to; three widgets at 20.00, standard rate; then Record.</summary>
-        Friend Shared Sub RecordQuote(ByVal frm As frmSalesQuote)
+        ''' <summary>
+        ''' What the customer picker's OK leads to; three widgets at 20.00, standard rate (with
+        ''' PickSupplier, the supplier column's button, its vendor picker answered by the caller); then Record.
+        ''' </summary>
+        Friend Shared Sub RecordQuote(ByVal frm As frmSalesQuote, Optional ByVal PickSupplier As Boolean = False)
             frm.txtCustNumber.Text = "Blue Bay Traders"
             frm.SetCustomer(False)
             ' The customer has no delivery locations: the ship-to is typed.
@@ -58,6 +61,7 @@ Namespace Forms
             Edit(frm.flxSales, 1, 4, "3")
             Edit(frm.flxSales, 1, 8, "20")
             Edit(frm.flxSales, 1, 10, "S")
+            If PickSupplier Then frm.GetType().GetMethod("flxSales_CellButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.flxSales, New C1.Win.C1FlexGrid.RowColEventArgs(1, 35)})
             frm.btnRecord.PerformClick()
         End Sub
 
@@ -141,6 +145,45 @@ Namespace Forms
             Assert.Equal("SO-000000001", strOrder)
             Assert.Equal("69.00", Scalar(strCompany, "SELECT CAST(decTotal AS decimal(19,2)) FROM tblOrderDoc WHERE strOrdDocID = 'SO-000000001'"))
             Assert.Equal("3.0000", Scalar(strCompany, "SELECT decStockQtyRemain FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001' AND strPartNumber = 'WIDGET'"))
+        End Sub
+
+        <Fact>
+        Public Sub QuoteConvertedIntoAPurchaseOrderForItsSupplierIsRecorded()
+            Dim strCompany As String = QuoteCompany()
+            Dim strOrder As String = Nothing, strConverted As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Quotes").Tag))
+                                    End Using
+                                    Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                                        RecordQuote(frm, True)
+                                        ' Convert AP's Purchase Order: one order for the line's supplier.
+                                        frm.mnuPurchaseOrder.PerformClick()
+                                    End Using
+                                    Using po As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
+                                        strConverted = po.txtDocNumber.Text & "|" & po.txtVendNumber.Text & "|" & CStr(po.flxPurchases(1, 1)) & "|" & CDec(po.flxPurchases(1, 4)).ToString("0") & "|" & CDec(po.flxPurchases(1, 10)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+                                        po.txtShipTo.Text = "Main store"
+                                        po.btnRecord.PerformClick()
+                                        strOrder = po.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    ' The item's vendor picker: its preferred vendor (Acme Supplies) taken.
+                                    Dim picker = TryCast(dlg, frmInvVendorPicker)
+                                    If picker IsNot Nothing Then picker.OK_Button.PerformClick() : Return True
+                                    ' Yes to "Sales Person is Blank. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' The order takes the next PO number and the quote's quantity at the supplier's cost (10.00).
+            Assert.Equal("PO-000000001|Acme Supplies|WIDGET|3|10.00", strConverted)
+            Assert.Equal("PO-000000001", strOrder)
+            Assert.Equal("Acme Supplies|QS-000000001|3.0000|30.0000", Scalar(strCompany, "SELECT P.strVendName + '|' + P.strOrdFQDocID + '|' + CAST(D.decBuyQty AS varchar) + '|' + CAST(D.decLineTotExc AS varchar) FROM tblOrderDocP P INNER JOIN tblOrderDocPDT D ON P.strOrdPDocID = D.strOrdPDocID"))
         End Sub
 
     End Class

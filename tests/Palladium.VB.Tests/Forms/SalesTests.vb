@@ -272,7 +272,7 @@ Namespace Forms
         <Fact>
         Public Sub QuoteTransferredOntoAnInvoiceIsPosted()
             ' A freehand quote (the AR panel's Quotes) for three widgets at 20.00, taken onto an invoice by its Transfer AR.
-            Dim strCompany As String = StockedCompany()
+            Dim strCompany As String = StockedCompany(server)
             Dim strInvoice As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -307,7 +307,7 @@ Namespace Forms
         <Fact>
         Public Sub InvoiceOnANonDeliveryDayRecordsWithoutAskingWhenTheCompanyIgnoresDeliveryDays()
             ' Blue Bay has no delivery days; the company's delivery-day check is set to Ignore.
-            Dim strCompany As String = StockedCompany()
+            Dim strCompany As String = StockedCompany(server)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCoOpts SET intARConfirmDelDtOnSaleDoc = @Ignore", cn)
                 cn.Open()
                 cmd.Parameters.AddWithValue("@Ignore", CInt(mEnums.PL_ARConfirmDeliveryDateOnSale.Ignore))

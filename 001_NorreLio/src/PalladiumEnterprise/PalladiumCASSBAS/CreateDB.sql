@@ -7130,6 +7130,7 @@ CREATE TABLE [dbo].[tblOrderDocP] (
     [decExchange] decimal(19,4) NULL DEFAULT 0,
     [strTerm] nvarchar(100) NULL,
     [bitPrinted] bit NULL DEFAULT 0,
+    [bitEmailed] bit NULL DEFAULT 0,
     [strShipTo] nvarchar(100) NULL,
     [bitSOCopyMulti] bit NULL DEFAULT 0,
     [bitSOCopy] bit NULL DEFAULT 0,
@@ -7157,8 +7158,12 @@ CREATE TABLE [dbo].[tblOrderDocP] (
     [decVATF] decimal(19,4) NULL DEFAULT 0,
     [decDiscAmt] decimal(19,4) NULL DEFAULT 0,
     [decDiscAmtF] decimal(19,4) NULL DEFAULT 0,
+    [strDiscFormatted] nvarchar(100) NULL,
     [bitBookmark] bit NULL DEFAULT 0,
     [bitFQConvert] bit NULL DEFAULT 0,
+    -- the order's revision copy (frmPurchases' ValidateRevisionDataEntry) reads these
+    [strOrdRFQDocID] nvarchar(100) NULL,
+    [bitRFQConvert] bit NULL DEFAULT 0,
     [decNetItemWeight] decimal(19,4) NULL DEFAULT 0,
     [decNetVolumetricWeight] decimal(19,4) NULL DEFAULT 0
 )
@@ -7201,6 +7206,8 @@ CREATE TABLE [dbo].[tblOrderDocPDT] (
     [strCurrency] nvarchar(100) NULL,
     [strBuyUnit] nvarchar(100) NULL,
     [decPriceEaExc] decimal(19,4) NULL DEFAULT 0,
+    [bitIsForeign] bit NULL DEFAULT 0,
+    [decPriceEaExcF] decimal(19,4) NULL DEFAULT 0,
     [intType] tinyint NULL,
     [decEaIncTax] decimal(19,4) NULL DEFAULT 0,
     [strTaxCode] nvarchar(100) NULL,
