@@ -33,6 +33,11 @@ namespace System.Windows.Ink
 
 namespace System.Windows.Input
 {
+    // The argument of a command binding's Executed handler (ucBankManager's commands).
+    public sealed class ExecutedRoutedEventArgs : global::System.Windows.RoutedEventArgs
+    {
+    }
+
     public class InputGesture
     {
     }
@@ -49,6 +54,13 @@ namespace System.Windows.Input
 
     public class RoutedUICommand : global::System.Windows.Input.RoutedCommand
     {
+        // frmBankManager's and frmBankManagerMappings' shared commands are made with it.
+        public RoutedUICommand(string text, string name, Type ownerType)
+        {
+            Text = text;
+        }
+
+        public string Text { get; set; }
     }
 
     public delegate void TextCompositionEventHandler(object sender, EventArgs e);

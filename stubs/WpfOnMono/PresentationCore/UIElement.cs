@@ -7,6 +7,9 @@ namespace System.Windows
     {
         public bool IsEnabled { get; set; } = true;
         public Visibility Visibility { get; set; }
+
+        // Nothing is shown here, so nothing takes the keyboard focus.
+        public bool Focus() => false;
     }
 }
 
@@ -41,5 +44,23 @@ namespace System.Windows
         public static void RegisterClassHandler(Type classType, RoutedEvent routedEvent, Delegate handler, bool handledEventsToo)
         {
         }
+    }
+}
+
+namespace System.Windows
+{
+    public abstract class PresentationSource : global::System.Windows.Threading.DispatcherObject
+    {
+        // Nothing is shown here, so no element is in a presentation source (ucBankManager's
+        // Loaded handler looks for the ElementHost's form through it).
+        public static PresentationSource FromVisual(Media.Visual visual) => null;
+    }
+}
+
+namespace System.Windows.Interop
+{
+    public class HwndSource : PresentationSource
+    {
+        public IntPtr Handle { get; }
     }
 }

@@ -38,6 +38,10 @@ namespace System.Windows.Controls
     {
     }
 
+    public class Border : global::System.Windows.Controls.Decorator
+    {
+    }
+
     public enum CharacterCasing
     {
     }
@@ -99,6 +103,7 @@ namespace System.Windows.Controls
 
     public class HeaderedItemsControl : global::System.Windows.Controls.ItemsControl
     {
+        public object Header { get; set; }
     }
 
     public class Image : global::System.Windows.FrameworkElement

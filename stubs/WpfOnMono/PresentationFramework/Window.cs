@@ -23,6 +23,7 @@ namespace System.Windows
         public Data.BindingExpressionBase SetBinding(DependencyProperty dp, Data.BindingBase binding) => null;
 
         public string Name { get; set; }
+        public object Tag { get; set; }
     }
 
     public class Window : Controls.ContentControl
@@ -70,13 +71,16 @@ namespace System.Windows
 
         // There is no XAML reader here. A WinForms form that hosts a WPF user control still builds
         // it: the control's named elements (its fields of WPF element types) are made as blank
-        // elements, so its code-behind runs; nothing is ever shown.
+        // elements, so its code-behind runs; nothing is ever shown. A field of the control's own
+        // type names its root element, which is the control itself.
         public static void LoadComponent(object component, Uri resourceLocator)
         {
             const Reflection.BindingFlags flags = Reflection.BindingFlags.Instance | Reflection.BindingFlags.Public | Reflection.BindingFlags.NonPublic | Reflection.BindingFlags.DeclaredOnly;
             foreach (var f in component.GetType().GetFields(flags))
             {
-                if (f.GetValue(component) == null && typeof(FrameworkElement).IsAssignableFrom(f.FieldType) && !f.FieldType.IsAbstract && f.FieldType.GetConstructor(Type.EmptyTypes) != null)
+                if (f.GetValue(component) == null && f.FieldType == component.GetType())
+                    f.SetValue(component, component);
+                else if (f.GetValue(component) == null && typeof(FrameworkElement).IsAssignableFrom(f.FieldType) && !f.FieldType.IsAbstract && f.FieldType.GetConstructor(Type.EmptyTypes) != null)
                     f.SetValue(component, Activator.CreateInstance(f.FieldType));
             }
         }
