@@ -127,6 +127,22 @@ namespace Palladium.Tests.Dal
         }
 
         [Fact]
+        public void CurrencyRevaluationValuesTheForeignBalanceAtTheRateOfTheDate()
+        {
+            // The foreign currency revaluation wizard's figures for a US-dollar bank account holding
+            // $100 booked at R1,500: the rate on the date is 16 rand a dollar (a later one is left out).
+            Run("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1010', 'USD Bank', 0, 0, 1, 'USD');" +
+                "INSERT INTO tblJournal (lngJourID, dteJournalDate, strSource) VALUES (3, '2026-02-01', 'FX1');" +
+                "INSERT INTO tblJournalEnt (lngJourID, intLineNum, intGLNumber, decAmount, decAmountF) VALUES (3, 1, '1010', 1500, 100);" +
+                "INSERT INTO tblCurrencyExc (strCurrency, dteDate, decRate) VALUES ('USD', '2026-06-01', 16);" +
+                "INSERT INTO tblCurrencyExc (strCurrency, dteDate, decRate) VALUES ('USD', '2026-07-01', 20)");
+
+            var row = _dal.GetForeignRevaluationDetails("GL", "1010", new DateTime(2026, 6, 30), "ZAR", false).Rows.Cast<DataRow>().Single();
+
+            Assert.Equal(new[] { 100m, 1500m, 15m, 16m, 100m }, new[] { "ForeignAmount", "LocalAmount", "CurrentROE", "REO", "RevaluationAmount" }.Select(c => Convert.ToDecimal(row[c])).ToArray());
+        }
+
+        [Fact]
         public async Task TaxCodeMoveChangesTheCustomersOfTheOldCodeAndCountsThem()
         {
             Run("INSERT INTO tblCustomers (strCustName, strTaxCode) VALUES ('C1', 'S'); INSERT INTO tblCustomers (strCustName, strTaxCode) VALUES ('C2', 'S'); INSERT INTO tblCustomers (strCustName, strTaxCode) VALUES ('C3', 'E')");

@@ -21650,10 +21650,12 @@ END
 GO
 
 -- The revaluation of one account (@SQinvToFind the module: GL, AR or AP; @SQAccount its number):
--- its foreign and home balance up to the date, the rate they imply (REO), the currency's rate on
--- the date (CurrentROE, foreign units per home unit as tblCurrencyExc keeps it) and the home
--- amount the revaluation books (RevaluationAmount). @SQFinancialYearCurrent 1 reads only the
--- current year's postings (a GL account's opening balance included).
+-- its foreign and home balance up to the date, the rate they imply (CurrentROE), the currency's
+-- rate on the date (REO, home units per foreign unit as tblCurrencyExc keeps it) and the home
+-- amount the revaluation books (RevaluationAmount), as the wizard's LoadExchangeRate works them.
+-- @SQFinancialYearCurrent 1 reads only the current year's postings (a GL account's opening
+-- balance included). The wizard's Customer, Vendor and Bank read a reference column each
+-- (strInvDocID, strInvPDocID, strSource); a balance has none.
 CREATE PROCEDURE [dbo].[GetForeignCurrencyRevaluationDetails]
     @SQinvToFind nvarchar(10),
     @SQAccount nvarchar(255),
@@ -21684,9 +21686,10 @@ BEGIN
     UPDATE #r SET [decRate] = (SELECT TOP 1 e.[decRate] FROM [dbo].[tblCurrencyExc] e WHERE e.[strCurrency] = #r.[strCurrencyCode] AND e.[dteDate] <= @SQRevauationDate ORDER BY e.[dteDate] DESC);
     SELECT r.[strModule], r.[strAccountNumber], r.[strAccountDescription], r.[intGLNumber], r.[strDesc], r.[strCurrencyCode],
         CAST(r.[ForeignAmount] AS decimal(19,4)) AS [ForeignAmount], CAST(r.[LocalAmount] AS decimal(19,4)) AS [LocalAmount],
-        CAST(CASE WHEN r.[LocalAmount] = 0 THEN 0 ELSE r.[ForeignAmount] / r.[LocalAmount] END AS decimal(19,6)) AS [REO],
-        CAST(ISNULL(r.[decRate], 0) AS decimal(19,6)) AS [CurrentROE],
-        CAST(CASE WHEN ISNULL(r.[decRate], 0) = 0 THEN 0 ELSE r.[ForeignAmount] / r.[decRate] - r.[LocalAmount] END AS decimal(19,4)) AS [RevaluationAmount]
+        CAST(ISNULL(r.[decRate], 0) AS decimal(19,6)) AS [REO],
+        CAST(CASE WHEN r.[ForeignAmount] = 0 THEN 0 ELSE r.[LocalAmount] / r.[ForeignAmount] END AS decimal(19,6)) AS [CurrentROE],
+        CAST(CASE WHEN ISNULL(r.[decRate], 0) = 0 THEN 0 ELSE r.[ForeignAmount] * r.[decRate] - r.[LocalAmount] END AS decimal(19,4)) AS [RevaluationAmount],
+        '' AS [strInvDocID], '' AS [strInvPDocID], '' AS [strSource]
     FROM #r r
     WHERE ISNULL(r.[strCurrencyCode], '') <> '' AND r.[strCurrencyCode] <> ISNULL(@SQHomeCurrency, '');
 END
