@@ -1,8 +1,9 @@
 ' 001's bank manager (frmBankManager, the General Ledger panel's Bank Manager item, hosting the WPF
-' ucBankManager): a batch line mapped to a ledger account recorded from the bank, against the sample
-' company (CreateDB + InstallCompany) on the SQL Server stand-in. WPF raises no Loaded event here and
-' its named elements start blank, so the test calls the control's Loaded handler with the menu header
-' its XAML gives; the statement import waits (its bank chooser and preview are WPF).
+' ucBankManager): a batch's lines mapped to a ledger account and to a customer recorded from the
+' bank, against the sample company (CreateDB + InstallCompany) on the SQL Server stand-in. WPF raises
+' no Loaded event here and its named elements start blank, so the test calls the control's Loaded
+' handler with the menu header its XAML gives; the statement import waits (its bank chooser, file
+' dialog and preview).
 Imports System.ComponentModel
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
@@ -22,7 +23,7 @@ Namespace Forms
         End Sub
 
         <Fact>
-        Public Sub GeneralLedgerLineIsRecordedFromTheBankAsACashBookJournal()
+        Public Sub LedgerAndCustomerLinesAreRecordedFromTheBank()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -41,7 +42,8 @@ Namespace Forms
                     GetType(ucBankManager).GetMethod("ucUserControl_Loaded", flags).Invoke(uc, {uc, Nothing})
                     Assert.Equal("1000", uc.txtAcct1.Text) ' the default bank
                     uc.txtComment1.Text = "June statement"
-                    Dim line As Global.Palladium.DAL.BMSetup = CType(uc.gcBankManager.ItemsSource, BindingList(Of Global.Palladium.DAL.BMSetup)).Single()
+                    Dim lines = CType(uc.gcBankManager.ItemsSource, BindingList(Of Global.Palladium.DAL.BMSetup))
+                    Dim line As Global.Palladium.DAL.BMSetup = lines.Single()
                     line.Date = #6/14/2026#
                     line.AccountType = "General Ledger"
                     line.AccountName = "6000"
@@ -49,25 +51,29 @@ Namespace Forms
                     line.Amount = -25
                     line.Total = -25
                     line.Comment = "Bank charges"
-                    Dim strDone As String = Nothing
+                    ' A customer's deposit on the next line.
+                    Dim receipt As New Global.Palladium.DAL.BMSetup With {.ID = 2, .Date = #6/14/2026#, .AccountType = mSystemVariables.PL_NameCustomer, .AccountName = "Blue Bay Traders", .DocumentType = "Receipt", .Amount = 100, .Total = 100, .Deposit = 100, .Comment = "Deposit"}
+                    lines.Add(receipt)
+                    ' The receipt allocates nothing: Yes applies it to the customer's deposits.
+                    Dim lstAsked As New List(Of String)
                     DialogPlay.Play(Sub() GetType(ucBankManager).GetMethod("Record_Executed", flags).Invoke(uc, {uc, Nothing}),
                         Function(dlg)
-                            If dlg.GetType().Name <> "MessageBoxForm" OrElse strDone IsNot Nothing Then Return False
-                            strDone = CStr(dlg.GetType().GetField("msgbox_text", flags).GetValue(dlg))
-                            dlg.DialogResult = DialogResult.OK
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            lstAsked.Add(CStr(dlg.GetType().GetField("msgbox_text", flags).GetValue(dlg)))
+                            dlg.DialogResult = DialogResult.Yes
                             Return True
                         End Function)
-                    Assert.Equal("Your Import has Updated Successfully", strDone)
-                    Assert.True(line.Posted)
+                    Assert.Equal({"A receipt value was entered on line 2 but does not match the allocated receipts. Apply the balance to deposits?", "Your Import has Updated Successfully"}, lstAsked.ToArray())
+                    Assert.True(line.Posted And receipt.Posted)
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
 
-            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1000'), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '6000'), (SELECT intGLNumber + ' ' + strComment FROM tblJournalEntryDocCB)", cn)
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '1000'), (SELECT decBalance FROM tblAccounts WHERE intGLNumber = '6000'), (SELECT intGLNumber + ' ' + strComment FROM tblJournalEntryDocCB), (SELECT strSource FROM tblCustPay), (SELECT decBalDue FROM tblCustomers WHERE strCustName = 'Blue Bay Traders')", cn)
                 cn.Open()
                 Using rdr As SqlDataReader = cmd.ExecuteReader()
                     rdr.Read()
-                    Assert.Equal({"-25.00", "25.00", "1000 Bank charges"}, {CDec(rdr(0)).ToString("0.00"), CDec(rdr(1)).ToString("0.00"), CStr(rdr(2))})
+                    Assert.Equal({"75.00", "25.00", "1000 Bank charges", "RC-000000001", "-100.00"}, {CDec(rdr(0)).ToString("0.00"), CDec(rdr(1)).ToString("0.00"), CStr(rdr(2)), CStr(rdr(3)), CDec(rdr(4)).ToString("0.00")})
                 End Using
             End Using
         End Sub
