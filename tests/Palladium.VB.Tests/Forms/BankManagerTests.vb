@@ -38,7 +38,7 @@ Namespace Forms
                 OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Bank Manager").Tag))
                 Using frm As frmBankManager = Application.OpenForms.OfType(Of frmBankManager)().Single()
                     Dim uc As ucBankManager = frm.UcBankManager1
-                    uc.btnRecord.Header = "#Rec#"
+                    uc.btnRecord.Header = "Record"
                     GetType(ucBankManager).GetMethod("ucUserControl_Loaded", flags).Invoke(uc, {uc, Nothing})
                     Assert.Equal("1000", uc.txtAcct1.Text) ' the default bank
                     uc.txtComment1.Text = "June statement"
