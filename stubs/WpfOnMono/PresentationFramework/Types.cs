@@ -63,6 +63,7 @@ namespace System.Windows.Controls
         public static readonly global::System.Windows.DependencyProperty TextProperty;
 
         public bool IsEditable { get; set; }
+        public string Text { get; set; }
     }
 
     public class ContextMenu : global::System.Windows.Controls.Primitives.MenuBase
