@@ -142,6 +142,14 @@ namespace Palladium.Tests.Dal
             Assert.Equal("Bank charges", line.AccountDescription);
             Assert.Equal(12.5m, line.Payment);
             Assert.Equal(0m, line.Receipt);
+
+            // A line not mapped yet takes the saved mapping its description holds, the lowest
+            // priority number first, with the statement's text as its comment where the mapping says so.
+            Run("INSERT INTO tblBankManagerImports (lngImportedID, strUserName, dteDate, strStatementDescription, strDocumentType, strAccountType, decAmount) VALUES (7, 'u', '2026-01-04', 'Monthly bank charges', 'Payment', '', -3);" +
+                "INSERT INTO tblBankManagerMappings (strMappingName, strDocumentType, strAccountType, intGLNumber, strComment, lngPriority, bitImportComment) " +
+                "VALUES ('bank', '', 'General Ledger', '4000', 'Bank', 2, 0), ('charges', 'Payment', 'General Ledger', '6000', '', 1, 1), ('charges', 'Receipt', 'General Ledger', '4000', '', 0, 0)");
+            var mapped = _dal.BMSetup_Select(7, "prBMPreview_Select").Single();
+            Assert.Equal(new[] { "General Ledger", "6000", "Bank charges", "Monthly bank charges", "charges" }, new[] { mapped.AccountType, mapped.AccountName, mapped.AccountDescription, mapped.Comment, mapped.MappingName });
         }
 
         [Fact]

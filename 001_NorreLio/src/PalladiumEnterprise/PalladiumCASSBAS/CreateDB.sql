@@ -23174,22 +23174,30 @@ GO
 -- The lines of an imported statement, read by position by 010's BMSetup_Select: import number,
 -- user, line id, date, statement description, document type, account type, comment, account (the
 -- customer, vendor or ledger account the account type names), its description, tax code, amount
--- (as a positive receipt or payment), mapping, group, Yodlee reference, reference.
+-- (as a positive receipt or payment), mapping, group, Yodlee reference, reference. A line with no
+-- account type yet takes the saved mapping (tblBankManagerMappings, as the preview's Edit Mappings
+-- saves it and then reloads the lines) whose name its statement description holds and whose
+-- document type is blank or its own, the lowest priority number first: the mapping's account
+-- type, account, tax code and comment (the statement description where bitImportComment is set).
 CREATE PROCEDURE [dbo].[prBMPreview_Select]
     @ID bigint
 AS
 BEGIN
     SET NOCOUNT ON;
     SELECT i.[lngImportedID], ISNULL(i.[strUserName], '') AS [strUserName], CAST(i.[lngId] AS bigint) AS [lngId], i.[dteDate], i.[strStatementDescription], i.[strDocumentType],
-        i.[strAccountType], i.[strComment],
-        COALESCE(NULLIF(i.[strCustName], ''), NULLIF(i.[strVendName], ''), i.[intGLNumber]) AS [strAccountName],
+        COALESCE(NULLIF(i.[strAccountType], ''), m.[strAccountType], i.[strAccountType]) AS [strAccountType],
+        COALESCE(NULLIF(i.[strComment], ''), CASE WHEN m.[bitImportComment] = 1 THEN i.[strStatementDescription] ELSE m.[strComment] END, i.[strComment]) AS [strComment],
+        COALESCE(NULLIF(i.[strCustName], ''), NULLIF(i.[strVendName], ''), NULLIF(i.[intGLNumber], ''), NULLIF(m.[strCustName], ''), NULLIF(m.[strVendName], ''), m.[intGLNumber], i.[intGLNumber]) AS [strAccountName],
         COALESCE(c.[strCustDesc], v.[strVendDesc], a.[strDesc]) AS [strAccountDescription],
-        i.[strTaxCode], CAST(ABS(ISNULL(i.[decAmount], 0)) AS decimal(19,4)) AS [decAmount], ISNULL(i.[strMappingName], '') AS [strMappingName],
+        COALESCE(NULLIF(i.[strTaxCode], ''), m.[strTaxCode], i.[strTaxCode]) AS [strTaxCode], CAST(ABS(ISNULL(i.[decAmount], 0)) AS decimal(19,4)) AS [decAmount], COALESCE(NULLIF(i.[strMappingName], ''), m.[strMappingName], '') AS [strMappingName],
         CAST(ISNULL(i.[lngGroupId], 0) AS bigint) AS [lngGroupId], ISNULL(i.[YodleeReference], '') AS [YodleeReference], ISNULL(i.[strReference], '') AS [strReference]
     FROM [dbo].[tblBankManagerImports] i
-    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
-    LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = i.[strVendName]
-    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = i.[intGLNumber]
+    LEFT JOIN [dbo].[tblBankManagerMappings] m ON ISNULL(i.[strAccountType], '') = '' AND m.[lngId] = (SELECT TOP 1 b.[lngId] FROM [dbo].[tblBankManagerMappings] b
+        WHERE ISNULL(b.[strMappingName], '') <> '' AND i.[strStatementDescription] LIKE '%' + b.[strMappingName] + '%' AND ISNULL(b.[strDocumentType], '') IN ('', i.[strDocumentType])
+        ORDER BY b.[lngPriority], b.[lngId])
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = COALESCE(NULLIF(i.[strCustName], ''), m.[strCustName])
+    LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = COALESCE(NULLIF(i.[strVendName], ''), m.[strVendName])
+    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = COALESCE(NULLIF(i.[intGLNumber], ''), m.[intGLNumber])
     WHERE i.[lngImportedID] = @ID
     ORDER BY i.[dteDate], i.[lngId];
 END
