@@ -98,6 +98,26 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub EditMappingsListsTheSavedMappingsWithTheirAccounts()
+            AccountsTests.CreateSampleCompany(server, "INSERT INTO tblBankManagerMappings (strMappingName, strDocumentType, strAccountType, intGLNumber, strComment, strTaxCode, lngPriority, bitImportComment) VALUES ('charges', 'Payment', 'General Ledger', '6000', 'Fees', '', 1, 0)")
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim maps As frmBankManagerMappings = Nothing
+            Using frm As New frmBankManager
+                DialogPlay.Play(Sub() GetType(ucBankManager).GetMethod("mnuEditMappings_Click", flags).Invoke(frm.UcBankManager1, {Nothing, Nothing}),
+                    Function(dlg)
+                        maps = TryCast(dlg, frmBankManagerMappings)
+                        If maps IsNot Nothing Then dlg.DialogResult = DialogResult.Cancel
+                        Return maps IsNot Nothing
+                    End Function)
+            End Using
+            ' Its list loads when WPF would raise Loaded.
+            DialogPlay.Play(Sub() GetType(ucBankManagerMappings).GetMethod("ucUserControl_Loaded", flags).Invoke(maps.UcBankManagerMappings1, {Nothing, Nothing}), Function(dlg) False)
+            Dim lstListed = CType(maps.UcBankManagerMappings1.gcMappings.ItemsSource, IEnumerable(Of Global.Palladium.DAL.BMMappings)).Select(Function(m) String.Join("|", m.strMappingName, m.strAccountType, m.strAccountName, m.strAccountDesc, m.strComment)).ToList()
+            Assert.Equal({"charges|General Ledger|6000|General Expenses|Fees"}, lstListed.ToArray())
+        End Sub
+
         Private Shared Function AllControls(ByVal ctl As Control) As IEnumerable(Of Control)
             Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
         End Function

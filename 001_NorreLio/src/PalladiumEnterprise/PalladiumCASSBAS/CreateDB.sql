@@ -23171,6 +23171,16 @@ BEGIN
 END
 GO
 
+-- The value, or the replacement where it is NULL or empty (the bank manager's mappings list reads
+-- each mapping's account and its description through it).
+CREATE FUNCTION [dbo].[IsNullOrEmpty] (@Value nvarchar(max), @Replacement nvarchar(max))
+RETURNS nvarchar(max)
+AS
+BEGIN
+    RETURN CASE WHEN ISNULL(@Value, '') = '' THEN @Replacement ELSE @Value END;
+END
+GO
+
 -- The lines of an imported statement, read by position by 010's BMSetup_Select: import number,
 -- user, line id, date, statement description, document type, account type, comment, account (the
 -- customer, vendor or ledger account the account type names), its description, tax code, amount
