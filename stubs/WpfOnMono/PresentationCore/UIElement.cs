@@ -11,6 +11,9 @@ namespace System.Windows
         // Nothing is shown here, so these are never raised; a hosted control's handlers are kept.
         public event Input.KeyEventHandler PreviewKeyDown;
         public event EventHandler LayoutUpdated;
+
+        // Nothing is shown here, so nothing takes the keyboard focus.
+        public bool Focus() => false;
     }
 }
 
@@ -45,5 +48,23 @@ namespace System.Windows
         public static void RegisterClassHandler(Type classType, RoutedEvent routedEvent, Delegate handler, bool handledEventsToo)
         {
         }
+    }
+}
+
+namespace System.Windows
+{
+    public abstract class PresentationSource : global::System.Windows.Threading.DispatcherObject
+    {
+        // Nothing is shown here, so no element is in a presentation source (ucBankManager's
+        // Loaded handler looks for the ElementHost's form through it).
+        public static PresentationSource FromVisual(Media.Visual visual) => null;
+    }
+}
+
+namespace System.Windows.Interop
+{
+    public class HwndSource : PresentationSource
+    {
+        public IntPtr Handle { get; }
     }
 }

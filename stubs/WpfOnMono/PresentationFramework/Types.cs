@@ -38,6 +38,10 @@ namespace System.Windows.Controls
     {
     }
 
+    public class Border : global::System.Windows.Controls.Decorator
+    {
+    }
+
     public enum CharacterCasing
     {
     }
@@ -59,6 +63,7 @@ namespace System.Windows.Controls
         public static readonly global::System.Windows.DependencyProperty TextProperty;
 
         public bool IsEditable { get; set; }
+        public string Text { get; set; }
     }
 
     public class ContextMenu : global::System.Windows.Controls.Primitives.MenuBase
@@ -99,6 +104,7 @@ namespace System.Windows.Controls
 
     public class HeaderedItemsControl : global::System.Windows.Controls.ItemsControl
     {
+        public object Header { get; set; }
     }
 
     public class Image : global::System.Windows.FrameworkElement

@@ -21685,10 +21685,12 @@ END
 GO
 
 -- The revaluation of one account (@SQinvToFind the module: GL, AR or AP; @SQAccount its number):
--- its foreign and home balance up to the date, the rate they imply (REO), the currency's rate on
--- the date (CurrentROE, foreign units per home unit as tblCurrencyExc keeps it) and the home
--- amount the revaluation books (RevaluationAmount). @SQFinancialYearCurrent 1 reads only the
--- current year's postings (a GL account's opening balance included).
+-- its foreign and home balance up to the date, the rate they imply (CurrentROE), the currency's
+-- rate on the date (REO, home units per foreign unit as tblCurrencyExc keeps it) and the home
+-- amount the revaluation books (RevaluationAmount), as the wizard's LoadExchangeRate works them.
+-- @SQFinancialYearCurrent 1 reads only the current year's postings (a GL account's opening
+-- balance included). The wizard's Customer, Vendor and Bank read a reference column each
+-- (strInvDocID, strInvPDocID, strSource); a balance has none.
 CREATE PROCEDURE [dbo].[GetForeignCurrencyRevaluationDetails]
     @SQinvToFind nvarchar(10),
     @SQAccount nvarchar(255),
@@ -21719,9 +21721,10 @@ BEGIN
     UPDATE #r SET [decRate] = (SELECT TOP 1 e.[decRate] FROM [dbo].[tblCurrencyExc] e WHERE e.[strCurrency] = #r.[strCurrencyCode] AND e.[dteDate] <= @SQRevauationDate ORDER BY e.[dteDate] DESC);
     SELECT r.[strModule], r.[strAccountNumber], r.[strAccountDescription], r.[intGLNumber], r.[strDesc], r.[strCurrencyCode],
         CAST(r.[ForeignAmount] AS decimal(19,4)) AS [ForeignAmount], CAST(r.[LocalAmount] AS decimal(19,4)) AS [LocalAmount],
-        CAST(CASE WHEN r.[LocalAmount] = 0 THEN 0 ELSE r.[ForeignAmount] / r.[LocalAmount] END AS decimal(19,6)) AS [REO],
-        CAST(ISNULL(r.[decRate], 0) AS decimal(19,6)) AS [CurrentROE],
-        CAST(CASE WHEN ISNULL(r.[decRate], 0) = 0 THEN 0 ELSE r.[ForeignAmount] / r.[decRate] - r.[LocalAmount] END AS decimal(19,4)) AS [RevaluationAmount]
+        CAST(ISNULL(r.[decRate], 0) AS decimal(19,6)) AS [REO],
+        CAST(CASE WHEN r.[ForeignAmount] = 0 THEN 0 ELSE r.[LocalAmount] / r.[ForeignAmount] END AS decimal(19,6)) AS [CurrentROE],
+        CAST(CASE WHEN ISNULL(r.[decRate], 0) = 0 THEN 0 ELSE r.[ForeignAmount] * r.[decRate] - r.[LocalAmount] END AS decimal(19,4)) AS [RevaluationAmount],
+        '' AS [strInvDocID], '' AS [strInvPDocID], '' AS [strSource]
     FROM #r r
     WHERE ISNULL(r.[strCurrencyCode], '') <> '' AND r.[strCurrencyCode] <> ISNULL(@SQHomeCurrency, '');
 END
@@ -23203,25 +23206,43 @@ BEGIN
 END
 GO
 
+-- The value, or the replacement where it is NULL or empty (the bank manager's mappings list reads
+-- each mapping's account and its description through it).
+CREATE FUNCTION [dbo].[IsNullOrEmpty] (@Value nvarchar(max), @Replacement nvarchar(max))
+RETURNS nvarchar(max)
+AS
+BEGIN
+    RETURN CASE WHEN ISNULL(@Value, '') = '' THEN @Replacement ELSE @Value END;
+END
+GO
+
 -- The lines of an imported statement, read by position by 010's BMSetup_Select: import number,
 -- user, line id, date, statement description, document type, account type, comment, account (the
 -- customer, vendor or ledger account the account type names), its description, tax code, amount
--- (as a positive receipt or payment), mapping, group, Yodlee reference, reference.
+-- (as a positive receipt or payment), mapping, group, Yodlee reference, reference. A line with no
+-- account type yet takes the saved mapping (tblBankManagerMappings, as the preview's Edit Mappings
+-- saves it and then reloads the lines) whose name its statement description holds and whose
+-- document type is blank or its own, the lowest priority number first: the mapping's account
+-- type, account, tax code and comment (the statement description where bitImportComment is set).
 CREATE PROCEDURE [dbo].[prBMPreview_Select]
     @ID bigint
 AS
 BEGIN
     SET NOCOUNT ON;
     SELECT i.[lngImportedID], ISNULL(i.[strUserName], '') AS [strUserName], CAST(i.[lngId] AS bigint) AS [lngId], i.[dteDate], i.[strStatementDescription], i.[strDocumentType],
-        i.[strAccountType], i.[strComment],
-        COALESCE(NULLIF(i.[strCustName], ''), NULLIF(i.[strVendName], ''), i.[intGLNumber]) AS [strAccountName],
+        COALESCE(NULLIF(i.[strAccountType], ''), m.[strAccountType], i.[strAccountType]) AS [strAccountType],
+        COALESCE(NULLIF(i.[strComment], ''), CASE WHEN m.[bitImportComment] = 1 THEN i.[strStatementDescription] ELSE m.[strComment] END, i.[strComment]) AS [strComment],
+        COALESCE(NULLIF(i.[strCustName], ''), NULLIF(i.[strVendName], ''), NULLIF(i.[intGLNumber], ''), NULLIF(m.[strCustName], ''), NULLIF(m.[strVendName], ''), m.[intGLNumber], i.[intGLNumber]) AS [strAccountName],
         COALESCE(c.[strCustDesc], v.[strVendDesc], a.[strDesc]) AS [strAccountDescription],
-        i.[strTaxCode], CAST(ABS(ISNULL(i.[decAmount], 0)) AS decimal(19,4)) AS [decAmount], ISNULL(i.[strMappingName], '') AS [strMappingName],
+        COALESCE(NULLIF(i.[strTaxCode], ''), m.[strTaxCode], i.[strTaxCode]) AS [strTaxCode], CAST(ABS(ISNULL(i.[decAmount], 0)) AS decimal(19,4)) AS [decAmount], COALESCE(NULLIF(i.[strMappingName], ''), m.[strMappingName], '') AS [strMappingName],
         CAST(ISNULL(i.[lngGroupId], 0) AS bigint) AS [lngGroupId], ISNULL(i.[YodleeReference], '') AS [YodleeReference], ISNULL(i.[strReference], '') AS [strReference]
     FROM [dbo].[tblBankManagerImports] i
-    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = i.[strCustName]
-    LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = i.[strVendName]
-    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = i.[intGLNumber]
+    LEFT JOIN [dbo].[tblBankManagerMappings] m ON ISNULL(i.[strAccountType], '') = '' AND m.[lngId] = (SELECT TOP 1 b.[lngId] FROM [dbo].[tblBankManagerMappings] b
+        WHERE ISNULL(b.[strMappingName], '') <> '' AND i.[strStatementDescription] LIKE '%' + b.[strMappingName] + '%' AND ISNULL(b.[strDocumentType], '') IN ('', i.[strDocumentType])
+        ORDER BY b.[lngPriority], b.[lngId])
+    LEFT JOIN [dbo].[tblCustomers] c ON c.[strCustName] = COALESCE(NULLIF(i.[strCustName], ''), m.[strCustName])
+    LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = COALESCE(NULLIF(i.[strVendName], ''), m.[strVendName])
+    LEFT JOIN [dbo].[tblAccounts] a ON a.[intGLNumber] = COALESCE(NULLIF(i.[intGLNumber], ''), m.[intGLNumber])
     WHERE i.[lngImportedID] = @ID
     ORDER BY i.[dteDate], i.[lngId];
 END
