@@ -90,7 +90,15 @@ namespace System.Windows.Controls
     {
     }
 
+    public class Expander : global::System.Windows.Controls.HeaderedContentControl
+    {
+    }
+
     public class Grid : global::System.Windows.Controls.Panel
+    {
+    }
+
+    public class GridViewColumn : global::System.Windows.DependencyObject
     {
     }
 
@@ -204,6 +212,10 @@ namespace System.Windows.Controls
         public string Text { get; set; }
     }
 
+    public class ToolBar : global::System.Windows.Controls.HeaderedItemsControl
+    {
+    }
+
     public class ToolBarTray : global::System.Windows.FrameworkElement
     {
     }
@@ -235,6 +247,10 @@ namespace System.Windows.Controls.Primitives
     {
     }
 
+    public class StatusBar : global::System.Windows.Controls.ItemsControl
+    {
+    }
+
     public class StatusBarItem : global::System.Windows.Controls.ContentControl
     {
     }
@@ -252,6 +268,13 @@ namespace System.Windows.Controls.Primitives
 namespace System.Windows.Interop
 {
     public class HwndHost : global::System.Windows.FrameworkElement
+    {
+    }
+}
+
+namespace Microsoft.Win32
+{
+    public class OpenFileDialog
     {
     }
 }
