@@ -320,7 +320,7 @@ Partial Friend Class frmPurchases
     End Sub
 
 
-    Private Sub mnuNavPrevious_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNavPrevious.Click
+    Private Sub mnuNavPrevious_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNavPrevious.Click, btnPrev.Click
         ' Document IDs are compared as text under the database collation, so "PI10" comes before
         ' "PI9" when moving back or forward.
         If Not blnPosted Then Exit Sub
@@ -423,7 +423,7 @@ Partial Friend Class frmPurchases
 
     End Sub
 
-    Private Sub mnuNavNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNavNext.Click
+    Private Sub mnuNavNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNavNext.Click, btnNext.Click
         ' Navigation works only once blnPosted is set.
         If Not blnPosted Then Exit Sub
 

@@ -151,6 +151,27 @@ Namespace Forms
             Assert.Equal(strTotal & "|" & strTotal, Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'PI-000000001'"))
         End Sub
 
+        <Fact>
+        Public Sub PreviousAndNextButtonsMoveBetweenTheVendorsOrders()
+            ' Two open orders for Acme Supplies; the second shown, then the toolbar's Previous and Next.
+            AccountsTests.CreateSampleCompany(server, StockSetup.Concat({1, 2}.Select(Function(n) String.Format("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-00000000{0}', 1, 'Acme Supplies', '2026-06-1{0}', 'R-{0}', 69, 0, 0, 'ZAR', 1, 60, 9)", n))).ToArray())
+            SignIn()
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                Using po As New frmPurchases(frmPurchases.PurchaseType.PurchaseOrder, False)
+                    DialogPlay.Play(Sub()
+                                        po.Show()
+                                        po.LoadDocument("PO-000000002")
+                                    End Sub, Function(dlg) False)
+                    DialogPlay.Play(Sub() po.btnPrev.PerformClick(), Function(dlg) False)
+                    Assert.Equal("PO-000000001|R-1", po.txtDocNumber.Text & "|" & po.txtReference.Text)
+                    DialogPlay.Play(Sub() po.btnNext.PerformClick(), Function(dlg) False)
+                    Assert.Equal("PO-000000002|R-2", po.txtDocNumber.Text & "|" & po.txtReference.Text)
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+        End Sub
+
         ''' <summary>An order received on its GRV and invoiced from the AP panel; the company.</summary>
         Private Function InvoiceAGRV() As String
             ' An open order for five widgets at 12.00; the goods received (GRV) account linked.
