@@ -18268,26 +18268,46 @@ END
 GO
 
 -- ===================== Vendor reconciliation worksheet, item budgets, journals to reverse =====================
--- Per vendor: what is owed as at the reconciliation date, the statement balance and ledger
--- balance recorded for that date, and the difference between what is owed and the statement.
+-- Per vendor, read by winVendorReconWorksheet by name and position: 0 vendor, description,
+-- currency, the ledger balance as at the date (as winVendorrecon works it out: home-currency
+-- amounts, else foreign, of the unreversed lines up to the date), the statement balance of the
+-- reconciliation recorded for that date, what its reconciling items add up to (debits less
+-- credits), the variance left (ledger less statement less reconciling items, as winVendorrecon
+-- records only at 0), 7 a selection flag the worksheet sets, 8 the reconciliation's id; from 9
+-- one column per active reconciling reason (named as the reason) with its items' total.
+-- @bitIsActive is the worksheet's Show Inactive box: 1 lists inactive vendors too.
 CREATE PROCEDURE [dbo].[prVendorReconWorksheet_SelectAll]
     @dteReconDate datetime,
     @bitIsActive bit = 0
 AS
 BEGIN
     SET NOCOUNT ON;
+    DECLARE @strHome nvarchar(100) = (SELECT TOP 1 [strCurrency] FROM [dbo].[tblCurrency] WHERE [bitHome] = 1);
     SELECT v.[strVendName], ISNULL(v.[strVendDesc], '') AS [strVendDesc], ISNULL(v.[strCurrency], '') AS [strCurrency],
         CAST(ISNULL(b.[decBalDue], 0) AS decimal(19,4)) AS [decBalDue], CAST(ISNULL(r.[decStatementBalance], 0) AS decimal(19,4)) AS [decStatementBal],
-        CAST(ISNULL(r.[decLedgerBalance], 0) AS decimal(19,4)) AS [decReconcilied],
-        CAST(ISNULL(b.[decBalDue], 0) - ISNULL(r.[decStatementBalance], 0) AS decimal(19,4)) AS [decVariance]
+        CAST(ISNULL(i.[decItems], 0) AS decimal(19,4)) AS [decReconcilied],
+        CAST(ISNULL(b.[decBalDue], 0) - ISNULL(r.[decStatementBalance], 0) - ISNULL(i.[decItems], 0) AS decimal(19,4)) AS [decVariance],
+        CAST(0 AS bit) AS [bitSelected], CAST(ISNULL(r.[lngVenReconId], 0) AS bigint) AS [lngVenReconId]
+    INTO #w
     FROM [dbo].[tblVendors] v
-    LEFT JOIN (SELECT t.[strVendName], SUM(d.[decAmount]) AS [decBalDue]
+    LEFT JOIN (SELECT t.[strVendName], SUM(CASE WHEN t.[strCurrency] = @strHome THEN d.[decAmount] ELSE d.[decAmountF] END) AS [decBalDue]
                FROM [dbo].[tblVendTrans] t INNER JOIN [dbo].[tblVendTransDT] d ON d.[lngVendTrID] = t.[lngVendTrID] AND ISNULL(d.[bitReversed], 0) = 0
-               WHERE d.[dteJournalDate] < DATEADD(day, 1, @dteReconDate)
+               WHERE d.[dteJournalDate] <= @dteReconDate
                GROUP BY t.[strVendName]) b ON b.[strVendName] = v.[strVendName]
     LEFT JOIN [dbo].[tblVendorRecon] r ON r.[strVendorNo] = v.[strVendName] AND CAST(r.[dteReconDate] AS date) = CAST(@dteReconDate AS date)
-    WHERE ISNULL(@bitIsActive, 0) = 0 OR ISNULL(v.[bitInactive], 0) = 0
-    ORDER BY v.[strVendName];
+    LEFT JOIN (SELECT [lngVenReconId], SUM(ISNULL([decDebit], 0) - ISNULL([decCredit], 0)) AS [decItems] FROM [dbo].[tblVendorReconDT] GROUP BY [lngVenReconId]) i ON i.[lngVenReconId] = r.[lngVenReconId]
+    WHERE ISNULL(@bitIsActive, 0) = 1 OR ISNULL(v.[bitInactive], 0) = 0;
+    DECLARE @sql nvarchar(max) = N'SELECT w.*';
+    DECLARE @lngId bigint = 0, @strName nvarchar(255);
+    WHILE 1 = 1
+    BEGIN
+        SELECT TOP 1 @lngId = [lngId], @strName = [strName] FROM [dbo].[tblVendorReconReasons] WHERE ISNULL([bitInactive], 0) = 0 AND [lngId] > @lngId ORDER BY [lngId];
+        IF @@ROWCOUNT = 0 BREAK;
+        SET @sql = @sql + N', CAST(ISNULL((SELECT SUM(ISNULL(d.[decDebit], 0) - ISNULL(d.[decCredit], 0)) FROM [dbo].[tblVendorReconDT] d WHERE d.[lngVenReconId] = w.[lngVenReconId] AND d.[lngReconReason] = '
+            + CAST(@lngId AS nvarchar(20)) + N'), 0) AS decimal(19,4)) AS ' + QUOTENAME(@strName);
+    END
+    SET @sql = @sql + N' FROM #w w ORDER BY w.[strVendName]';
+    EXEC sp_executesql @sql;
 END
 GO
 
@@ -21571,7 +21591,7 @@ GO
 
 -- The vendor reconciliations on the date (of one vendor, or all), read by position: index,
 -- vendor number, vendor name, reconciling total, ledger balance as debit, as credit, reconciled
--- (the statement balance equals the ledger balance with the items), comment. @IsReconciled 1
+-- (the statement balance equals the ledger balance less the items, as winVendorrecon records), comment. @IsReconciled 1
 -- keeps only the reconciled ones.
 CREATE PROCEDURE [dbo].[SPRptVendorReconLoadQuery]
     @dteReconDate datetime,
@@ -21586,7 +21606,7 @@ BEGIN
               CAST(CASE WHEN ISNULL(r.[decLedgerBalance], 0) > 0 THEN r.[decLedgerBalance] ELSE 0 END AS decimal(19,4)) AS [decOpenBalanceDr],
               CAST(CASE WHEN ISNULL(r.[decLedgerBalance], 0) < 0 THEN -r.[decLedgerBalance] ELSE 0 END AS decimal(19,4)) AS [decOpenBalanceCr],
               CAST(CASE WHEN ISNULL(r.[decStatementBalance], 0) = ISNULL(r.[decLedgerBalance], 0)
-                        + ISNULL((SELECT SUM(ISNULL(d.[decDebit], 0) - ISNULL(d.[decCredit], 0)) FROM [dbo].[tblVendorReconDT] d WHERE d.[lngVenReconId] = r.[lngVenReconId]), 0)
+                        - ISNULL((SELECT SUM(ISNULL(d.[decDebit], 0) - ISNULL(d.[decCredit], 0)) FROM [dbo].[tblVendorReconDT] d WHERE d.[lngVenReconId] = r.[lngVenReconId]), 0)
                    THEN 1 ELSE 0 END AS bit) AS [bitIsReconciled],
               ISNULL(r.[strComment], '') AS [strComment], r.[lngVenReconId]
           FROM [dbo].[tblVendorRecon] r LEFT JOIN [dbo].[tblVendors] v ON v.[strVendName] = r.[strVendorNo]
