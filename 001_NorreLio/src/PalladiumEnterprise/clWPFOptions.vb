@@ -1210,5 +1210,25 @@ Namespace NorreLio.PalladiumEnterprise
             frmPurchaseReorder.ShowDialog()
         End Sub
 
+        ''' <summary>
+        ''' 005's documents-awaiting-approval view opens a pending purchase requisition for its
+        ''' approver, as FrmPODocsAwaitingApproval's double-click does.
+        ''' </summary>
+        Public Sub OpenAwaitingPRApprovalFormByDocNumber(docNumber As String)
+            Dim frmPO As New frmPurchases(frmPurchases.PurchaseType.Requisition, False)
+            frmPO.blnLoadApproverDoc = True
+            frmPO.strApproverDocNumber = docNumber
+            frmPO.ShowDialog()
+        End Sub
+
+        ''' <summary>The same view's pending inventory requisition, opened for approval.</summary>
+        Public Sub OpenAwaitingIRApprovalFormByDocNumber(docNumber As String)
+            Dim frmIR As New frmInvAdjustments
+            frmIR.SetAdjustmentType(Settings.mEnums.PL_AdjustmentDocType.PL_IRApproval)
+            frmIR.blnLoadApproverDoc = True
+            frmIR.strApproverDocNumber = docNumber
+            frmIR.ShowDialog()
+        End Sub
+
     End Class
 End Namespace

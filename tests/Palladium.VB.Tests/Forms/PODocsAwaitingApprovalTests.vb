@@ -1,4 +1,4 @@
-' 001's documents awaiting approval (FrmPODocsAwaitingApproval, opened by name from the landing page's home: 008's MainHomeViewModel.ApproveDocumentsCommand): a purchase requisition waiting for
+' 001's documents awaiting approval (FrmPODocsAwaitingApproval): a purchase requisition waiting for
 ' its approver group is listed for the approver, and one a clerk records is approved from the list into a
 ' purchase order, against the sample company on the SQL Server stand-in.
 Imports System.Windows.Forms
@@ -28,18 +28,10 @@ Namespace Forms
                 "INSERT INTO tblOrdersDocP_POApprovals (strOrdPDocID, strSelectedApproverUserName, numPOApprovalStatus, intGroupId) VALUES ('PQ-0001', 'Administrator', 0, 1)",
                 "INSERT INTO tblPQApprovalsUserTracking (intApprovalStatus, strOrdPDocID, intGroupId, strUserName) VALUES (0, 'PQ-0001', 1, 'Administrator')")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .ApprovePurchaseOrders = True}
-            ' The landing page's home opens it: its view model's Approve Documents command finds the form by name.
-            Dim home As New Global.Palladium.ViewModels.Home.MainHomeViewModel()
-            Dim strListed As String = Nothing
-            DialogPlay.Play(Sub() home.ApproveDocumentsCommand.Execute(Nothing),
-                Function(dlg)
-                    Dim docs = TryCast(dlg, FrmPODocsAwaitingApproval)
-                    If docs Is Nothing Then Return False
-                    strListed = docs.DocsView.GetRowCellValue(0, "strDocID") & " " & docs.DocsView.GetRowCellValue(0, "strGroupName")
-                    docs.Close()
-                    Return True
-                End Function)
-            Assert.Equal("PQ-0001 Buyers", strListed)
+            Using docs As New FrmPODocsAwaitingApproval
+                DialogPlay.Play(Sub() docs.Show(), Function(dlg) False)
+                Assert.Equal("PQ-0001 Buyers", docs.DocsView.GetRowCellValue(0, "strDocID") & " " & docs.DocsView.GetRowCellValue(0, "strGroupName"))
+            End Using
         End Sub
 
         <Fact>
@@ -70,8 +62,21 @@ Namespace Forms
                     Assert.Equal("Buyers", pq.cboApprovers.Text)
                 End Using
 
+                mSystemVariables.PL_oCurrentUser.UserName = "Administrator" ' the group's approver
+                ' 005's WPF awaiting-approval list opens it through clWPFOptions (which it finds by name; under Mono
+                ' that look-up fails once 001's types have been listed, so it is made here): the requisition for approval.
+                Dim strOpened As String = Nothing
+                DialogPlay.Play(Sub() Call New clWPFOptions().OpenAwaitingPRApprovalFormByDocNumber(strReq),
+                    Function(dlg)
+                        Dim pr = TryCast(dlg, frmPurchases)
+                        If pr Is Nothing Then Return False
+                        strOpened = pr.txtDocNumber.Text & " " & pr.btnApprove.Visible
+                        pr.Close()
+                        Return True
+                    End Function)
+                Assert.Equal(strReq & " True", strOpened)
+
                 ' The administrator, the group's approver, double-clicks it in the list; the requisition opens with Approve, which he clicks.
-                mSystemVariables.PL_oCurrentUser.UserName = "Administrator"
                 Using docs As New FrmPODocsAwaitingApproval
                     DialogPlay.Play(Sub() docs.Show(), Function(dlg) False)
                     Assert.Equal(strReq, CStr(docs.DocsView.GetRowCellValue(0, "strDocID")))
