@@ -62,8 +62,21 @@ Namespace Forms
                     Assert.Equal("Buyers", pq.cboApprovers.Text)
                 End Using
 
+                mSystemVariables.PL_oCurrentUser.UserName = "Administrator" ' the group's approver
+                ' 005's WPF awaiting-approval list opens it through clWPFOptions (which it finds by name; under Mono
+                ' that look-up fails once 001's types have been listed, so it is made here): the requisition for approval.
+                Dim strOpened As String = Nothing
+                DialogPlay.Play(Sub() Call New clWPFOptions().OpenAwaitingPRApprovalFormByDocNumber(strReq),
+                    Function(dlg)
+                        Dim pr = TryCast(dlg, frmPurchases)
+                        If pr Is Nothing Then Return False
+                        strOpened = pr.txtDocNumber.Text & " " & pr.btnApprove.Visible
+                        pr.Close()
+                        Return True
+                    End Function)
+                Assert.Equal(strReq & " True", strOpened)
+
                 ' The administrator, the group's approver, double-clicks it in the list; the requisition opens with Approve, which he clicks.
-                mSystemVariables.PL_oCurrentUser.UserName = "Administrator"
                 Using docs As New FrmPODocsAwaitingApproval
                     DialogPlay.Play(Sub() docs.Show(), Function(dlg) False)
                     Assert.Equal(strReq, CStr(docs.DocsView.GetRowCellValue(0, "strDocID")))
