@@ -71,7 +71,8 @@ Partial Public Class frmInvWorkOrders
                                 ' the quantity.
                                 rowWO(8) = CType(readWO(7), String)
                                 rowWO(9) = CType(readWO(5), Decimal)
-                                rowWO(10) = CType(readWO(6), String)
+                                ' An item the card saved has no BOM notes (NULL).
+                                rowWO(10) = If(IsDBNull(readWO(6)), "", CType(readWO(6), String))
                             End While
                             readWO.Close()
                         End Using

@@ -87,6 +87,80 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub ANewJobFromTheJobPickersNewIsRecordedForTheItemPickedAndListedToAdd()
+            ' The job's item is picked in the item picker (BOM items only); the job starts now.
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+                "UPDATE tblLastIDs SET lngPSNumber = 7",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
+                "UPDATE tblInv SET bitUseBOM = 1, strAcctSet = '', strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAvail, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 0, 0, 0, 0, 1)")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
+            mSystemVariables.oCurrencyFormat = New clCurrencyFormat
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+            mSysVariables.dteEarliestAllowed = Date.Today.AddYears(-1)
+            mSysVariables.dteMaximumAllowed = Date.Today.AddYears(1)
+            mSysVariables.dteSessionDate = Date.Today
+
+            Dim strJob As String = Nothing, strListed As String = Nothing, strAdded As String = Nothing
+            Dim lstClicked As New List(Of String)
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using frm As New frmInvWorkOrders
+                                        frm.Show()
+                                        frm.btnJobs.PerformClick()
+                                        strAdded = CStr(frm.flxWO(1, 0)) & "|" & CStr(frm.flxWO(1, 5)) & "|" & CStr(frm.flxWO(1, 7))
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim job = TryCast(dlg, frmInvProductionJob), pick = TryCast(dlg, frmInvWorkOrdersPicker), items = TryCast(dlg, frmInvPickerNew)
+                                    ' Each button is clicked once, after the step returns, so its dialog runs in the form's own loop.
+                                    Dim click = Sub(frm As Form, strButton As String, act As Action)
+                                                    If lstClicked.Contains(strButton) Then Return
+                                                    lstClicked.Add(strButton)
+                                                    frm.BeginInvoke(act)
+                                                End Sub
+                                    If items IsNot Nothing Then
+                                        Dim grid = items.pnlInventory.Controls.OfType(Of Global.Palladium.Controls.WinPickerControl)().SingleOrDefault()
+                                        If grid Is Nothing OrElse grid.thisView.RowCount = 0 Then Return True
+                                        grid.thisView.FocusedRowHandle = Enumerable.Range(0, grid.thisView.RowCount).Single(Function(r) CStr(grid.thisView.GetRowCellValue(r, "strPartNumber")) = "WIDGET")
+                                        items.OK_Button.PerformClick()
+                                    ElseIf job IsNot Nothing AndAlso job.txtPartNumber.Text = "" Then
+                                        click(job, "Find", AddressOf job.cmdFind.PerformClick)
+                                    ElseIf job IsNot Nothing AndAlso job.btnRecord.Enabled Then
+                                        job.nudReqQty.Value = 4
+                                        click(job, "Record", AddressOf job.btnRecord.PerformClick)
+                                    ElseIf job IsNot Nothing Then
+                                        strJob = job.lblDocNumber.Text
+                                        job.Close()
+                                    ElseIf pick IsNot Nothing AndAlso strJob Is Nothing Then
+                                        click(pick, "New", AddressOf pick.btnNew.PerformClick)
+                                    ElseIf pick IsNot Nothing Then
+                                        strListed = String.Join(";", pick.lvwDocs.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & i.SubItems(4).Text))
+                                        pick.lvwDocs.Items(0).Checked = True
+                                        pick.OK_Button.PerformClick()
+                                    Else
+                                        Return False
+                                    End If
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+
+            Assert.Equal("PS-000000008", strJob)
+            Assert.Equal("PS-000000008|WIDGET", strListed)
+            Assert.Equal("PS-000000008|WIDGET|MAIN", strAdded)
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Using cmd As New SqlCommand("SELECT strPartNumber + '|' + strLocName + '|' + CAST(CAST(decReqQty AS int) AS varchar) + '|' + CAST((SELECT lngPSNumber FROM tblLastIDs) AS varchar) FROM tblProductionSchedule", cn)
+                    Assert.Equal("WIDGET|MAIN|4|8", CStr(cmd.ExecuteScalar()))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub CompletingAWorksOrdersLastOpenJobFromTheScheduleClearsTheOrder()
             ' WO1's second job is made; its first job, opened from the schedule's open jobs, is completed.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
