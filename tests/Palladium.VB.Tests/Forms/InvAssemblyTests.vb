@@ -21,8 +21,8 @@ Namespace Forms
             Me.server = server
         End Sub
 
-        <Fact>
-        Public Sub ComponentsLeaveAndTheAssembledItemComesInUnderOneBalancedJournal()
+        ''' <summary>The sample company with LEG, TOP and TABLE in stock at MAIN, each in a bin of its own, and the settings the form reads.</summary>
+        Private Function CreateCompany(ParamArray strExtraSql() As String) As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
@@ -39,6 +39,7 @@ Namespace Forms
                 batches.Add(String.Format("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('{0}', 'MAIN', 'STOCK', {1}, 0, {1}, 0, {2}, 0, 1)", item))
                 batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('{0}', 'MAIN', {3}, {1}, 0, {1}, 1, 1)", item))
             Next
+            batches.AddRange(strExtraSql)
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
@@ -51,7 +52,12 @@ Namespace Forms
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
+            Return strCompany
+        End Function
 
+        <Fact>
+        Public Sub ComponentsLeaveAndTheAssembledItemComesInUnderOneBalancedJournal()
+            Dim strCompany As String = CreateCompany()
             Dim lstMessages As New List(Of String)
             Dim strNumber As String = Nothing
             DialogPlay.Play(Sub()
@@ -88,6 +94,41 @@ Namespace Forms
                 Assert.Equal({"LEG 6.0000 15.0000", "TOP 4.0000 40.0000", "TABLE 2.0000 40.0000"}, {"LEG", "TOP", "TABLE"}.Select(Function(p) value("SELECT strPartNumber + ' ' + CAST(decOnHand AS varchar) + ' ' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = '" & p & "'")))
                 Assert.Equal("1|20.00|20.00", value("SELECT CAST(COUNT(DISTINCT lngJourID) AS varchar) + '|' + CAST(CAST(SUM(decDebits) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(decCredits) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
                 Assert.Equal(strNumber & "|3", value("SELECT d.strAsmDocID + '|' + CAST(COUNT(*) AS varchar) FROM tblInvAsmDoc d INNER JOIN tblInvAsmDocDT l ON l.strAsmDocID = d.strAsmDocID GROUP BY d.strAsmDocID"))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub LoadProductionJobFillsTheJobsItemAndItsBillOfMaterialsAtCostAndRecordsThem()
+            ' An open job for one table, whose bill of materials is four legs and a top.
+            Dim strCompany As String = CreateCompany("UPDATE tblInv SET intBOMQty = 1, bitUseBOM = 1 WHERE strPartNumber = 'TABLE'",
+                "INSERT INTO tblInvBOM (strPartNumber, strPartItemNumber, strLocName, intQtyToUse) VALUES ('TABLE', 'LEG', 'MAIN', 4), ('TABLE', 'TOP', 'MAIN', 1)",
+                "INSERT INTO tblProductionSchedule (strProdNumber, strPartNumber, decReqQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, decManQty, bitCleared, dteSystemDate, strUserName) VALUES ('PS-000000007', 'TABLE', 1, 'MAIN', '2026-06-10', '2026-06-20', 0, 0, 0, 0, '2026-06-01', 'Administrator')")
+            Dim strLoaded As String = Nothing, strNumber As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Assembly").Tag))
+                                End Using
+                                Using frm As frmInvAssembly = Application.OpenForms.OfType(Of frmInvAssembly)().Single()
+                                    frm.btnLoadProdJob.PerformClick()
+                                    ' Each grid keeps a blank line for the next item.
+                                    strLoaded = String.Join(";", {frm.flxComponent, frm.flxAssembly}.SelectMany(Function(flx) Enumerable.Range(1, flx.Rows.Count - 1).Where(Function(r) CStr(flx(r, "Number")) <> "").Select(Function(r) String.Format("{0} {1:0.##} {2:0.00}", flx(r, "Number"), flx(r, "Quantity"), flx(r, "Amount")))))
+                                    frm.btnRecord.PerformClick()
+                                    strNumber = If(frm.btnRecord.Enabled, "", frm.lblDocNumber.Text)
+                                End Using
+                            End Sub,
+                            Function(dlg)
+                                Dim pick = TryCast(dlg, frmInvWorkOrdersPicker)
+                                If pick Is Nothing OrElse pick.lvwDocs.Items.Count = 0 Then Return False
+                                pick.lvwDocs.Items(0).Selected = True
+                                pick.OK_Button.PerformClick()
+                                Return True
+                            End Function)
+            ' Four legs at 2.50 and a top at 10.00 make the table's 20.00.
+            Assert.Equal("LEG 4 10.00;TOP 1 10.00;TABLE 1 20.00", strLoaded)
+            Assert.NotEqual("", strNumber)
+            Using cn As New SqlConnection(strCompany)
+                cn.Open()
+                Assert.Equal("2.0000 40.0000", CStr(New SqlCommand("SELECT CAST(decOnHand AS varchar) + ' ' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'TABLE'", cn).ExecuteScalar()))
             End Using
         End Sub
 
