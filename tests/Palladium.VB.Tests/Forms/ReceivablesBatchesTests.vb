@@ -53,7 +53,8 @@ Namespace Forms
                                     dlg.DialogResult = DialogResult.Cancel
                                     Return True
                                 End Function)
-                Assert.Matches("^Load report failed[^#]*crPrintBatches[^#]*##$", strReport)
+                ' The checked invoice is printed through frmSales first (its invoice form), then the list.
+                Assert.Matches("^Load report failed\.##Load report failed[^#]*crPrintBatches[^#]*##$", strReport)
                 ' The print refreshed the list. IN-2 checked again and set as printed (Yes): no longer listed as unprinted.
                 frm.lvwPrintBatch.Items(1).Checked = True
                 DialogPlay.Play(Sub() frm.btnRemove.PerformClick(),

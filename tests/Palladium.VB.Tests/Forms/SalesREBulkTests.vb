@@ -74,6 +74,10 @@ Namespace Forms
                                     ElseIf dlg.GetType().Name = "MessageBoxForm" Then
                                         ' Yes to "not a Delivery Day" (none is set up); the bulk run's notice only has OK, its answer unread.
                                         dlg.DialogResult = DialogResult.Yes
+                                    ElseIf TypeOf dlg Is frmErrorDialog Then
+                                        ' The issued invoice is then printed or e-mailed as the entry says: that stops at the Crystal stand-in.
+                                        Assert.StartsWith("Load report failed", DirectCast(dlg, frmErrorDialog).lblErrorMessage.Text)
+                                        dlg.DialogResult = DialogResult.Cancel
                                     Else
                                         Return False
                                     End If

@@ -22901,7 +22901,7 @@ CREATE TABLE [dbo].[tblEFRISUganda] (
     [strInvDocID] nvarchar(100) NULL,
     [intTransactionType] int NULL,
     [strQRcodePlan] nvarchar(max) NULL,
-    [strQRcode] nvarchar(max) NULL,
+    [strQRcode] varbinary(max) NULL,
     [strInvoiceNum] nvarchar(100) NULL,
     [strAntifakeCode] nvarchar(100) NULL,
     [strInvoiceId] nvarchar(100) NULL,
@@ -22953,7 +22953,7 @@ CREATE PROCEDURE [dbo].[GetEFDSigninvoiceResponseDetailsForAR]
 AS
 BEGIN
     SET NOCOUNT ON;
-    SELECT [TPIN], [ESDTime], [InvoiceCode], [InvoiceNumber], [BuyerName], [BuyerTPIN], [TerminalID], [TotalAmount], [VerificationUrl], [FiscalCode], [TaxLabel], [CategoryName],
+    SELECT [TPIN], [ESDTime], [InvoiceCode], [InvoiceNumber], [BuyerName], [BuyerTPIN], [TerminalID], [TotalAmount], CAST(NULL AS varbinary(max)) AS [VerificationUrl], [FiscalCode], [TaxLabel], [CategoryName],
         [Rate], [TaxAmount], [ESDCDate], [ESDCTime], CAST(NULL AS varbinary(max)) AS [QRCode], [VerificationUrl] AS [VerificationUrlPlain]
     FROM [dbo].[tblEFDInvoiceDetails]
     WHERE [strInvDocID] = @SQDocNumber
