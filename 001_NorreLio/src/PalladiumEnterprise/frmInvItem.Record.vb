@@ -6,7 +6,8 @@ Namespace NorreLio.PalladiumEnterprise
 ''' The item card's own filling and filing, written from what the card's other parts call and the
 ''' private fields they read (blnIsNew, blnLoadForm, blnLoadingForm, strPartNumberInDB, oFileList):
 ''' the lists the card chooses from, the location matrix, one item loaded from tblInv, and the
-''' item filed to tblInv, tblInvExt (one row per location) and tblInvF when OK is pressed.
+''' item filed to tblInv, tblInvExt (one row per location), tblInvPrice (the price grid) and tblInvF
+''' when OK is pressed.
 ''' The Inventory panel opens the card empty (a new item); New(strPartNumber) opens an item.
 ''' </summary>
 Partial Public Class frmInvItem
@@ -64,6 +65,8 @@ Partial Public Class frmInvItem
             If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
         cboDimensionProfile.SelectedIndex = 0
+        SetCoulmnForPricing()
+        RefreshPricing()
     End Sub
 
     ''' <summary>Fills cboInvNumConv with the active item numbering conventions.</summary>
@@ -242,12 +245,59 @@ Partial Public Class frmInvItem
         mskPartNumber.Enabled = False
         populateLocationFg(False)
         RefreshFiles()
+        RefreshPricing()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the price grid, one row a price list period (lstPricelist: every active period for a
+    ''' new item, the item's tblInvPrice rows otherwise); each row keeps its period as UserData.
+    ''' </summary>
+    Private Sub RefreshPricing()
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            If blnIsNew Then LoadQueryNew() Else LoadQueryEdit(strPartNumberInDB)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
+        End Try
+        flxPricing.Rows.Count = 1
+        For Each o As PriceListInfo In lstPricelist
+            Dim r As C1.Win.C1FlexGrid.Row = flxPricing.Rows.Add()
+            r.UserData = o
+            r("Pricelist") = o.strPricelist
+            r("Effective Date") = CDate(o.strStartDate).ToString("dd-MMM-yy") & " - " & CDate(o.strEndDate).ToString("dd-MMM-yy")
+            r("Selling Price") = CDec(o.decSelling) : r("Estimated Local Cost") = CDec(o.decEstLocalCost) : r("Estimated Import Cost") = CDec(o.decEstImportCost) : r("Old Selling Price") = CDec(o.decOldSelling)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Files the price grid as the price list form and its updater do: each period's prices on the
+    ''' item's tblInvPrice row (added when it has none), a changed selling price tracked.
+    ''' </summary>
+    Private Sub SavePricing(ByVal strPart As String, ByVal trans As SqlTransaction)
+        flxPricing.FinishEditing()
+        For i As Integer = 1 To flxPricing.Rows.Count - 1
+            Dim o As PriceListInfo = CType(flxPricing.Rows(i).UserData, PriceListInfo)
+            Dim decSell As Decimal = CDec(flxPricing(i, "Selling Price")), decOld As Decimal = CDec(flxPricing(i, "Old Selling Price"))
+            Dim cmd As New SqlCommand("UPDATE tblInvPrice SET decSelling = @SQSell, decEstLocalCost = @SQLocal, decEstImportCost = @SQImport, dteLastUpdated = GETDATE() WHERE strPartNumber = @SQPart AND strPricelist = @SQPricelist AND uidPriceBasedID = @SQuid", cn, trans)
+            cmd.Parameters.AddWithValue("@SQSell", decSell)
+            cmd.Parameters.AddWithValue("@SQLocal", CDec(flxPricing(i, "Estimated Local Cost")))
+            cmd.Parameters.AddWithValue("@SQImport", CDec(flxPricing(i, "Estimated Import Cost")))
+            cmd.Parameters.AddWithValue("@SQPart", strPart)
+            cmd.Parameters.AddWithValue("@SQPricelist", o.strPricelist)
+            cmd.Parameters.AddWithValue("@SQuid", Guid.Parse(o.strGuid))
+            If cmd.ExecuteNonQuery() = 0 Then
+                cmd.CommandText = "INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling, decEstLocalCost, decEstImportCost, dteLastUpdated) VALUES (@SQuid, @SQPart, @SQPricelist, @SQSell, @SQLocal, @SQImport, GETDATE())"
+                cmd.ExecuteNonQuery()
+            End If
+            If decSell <> decOld Then Call New clPricelistTracking().Save(trans, strPart, "Manual", o.strPricelist, decOld, decSell, Guid.Parse(o.strGuid))
+        Next
     End Sub
 
     ''' <summary>
     ''' Files the card: tblInv (a new item is refused when its number is taken), a tblInvExt row
     ''' for each location that has none, the matrix's account sets, bins and default location
-    ''' (SaveLocations), and the files. One transaction; False when nothing was filed.
+    ''' (SaveLocations), the price grid (SavePricing) and the files. One transaction; False when
+    ''' nothing was filed.
     ''' </summary>
     Friend Function SaveItem() As Boolean
         Dim trans As SqlTransaction = Nothing
@@ -304,6 +354,7 @@ Partial Public Class frmInvItem
             SaveLocations(trans)
             ' SaveLocations rolls the transaction back and says so itself when a row fails.
             If trans.Connection Is Nothing Then Return False
+            SavePricing(strPart, trans)
 
             Dim del As New SqlCommand("DELETE FROM tblInvF WHERE strPartNumber = @SQPart", cn, trans)
             del.Parameters.AddWithValue("@SQPart", strPart)

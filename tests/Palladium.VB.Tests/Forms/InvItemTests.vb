@@ -1,7 +1,7 @@
 ' 001's item card (frmInvItem, the Inventory panel's Items item): a new item filed from the card
-' with its location's account set, then opened again on that item, changed and filed, against the
-' sample company (CreateDB + InstallCompany) on the SQL Server stand-in; a second new item under a
-' number already taken is refused.
+' with its location's account set and its REGULAR price, then opened again on that item (the price
+' shown again), changed and filed, against the sample company (CreateDB + InstallCompany) on the
+' SQL Server stand-in; a second new item under a number already taken is refused.
 Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -57,6 +57,7 @@ Namespace Forms
                                     For i As Integer = 1 To frm.fgAcctSetLoc.Rows.Count - 1
                                         Edit(frm.fgAcctSetLoc, i, frm.fgAcctSetLoc.Cols("Account Set").Index, "STOCK")
                                     Next
+                                    Edit(frm.flxPricing, frm.flxPricing.FindRow("REGULAR", 1, frm.flxPricing.Cols("Pricelist").Index, False), frm.flxPricing.Cols("Selling Price").Index, "25")
                                     frm.OK_Button.PerformClick()
                                     blnFiled(0) = frm.IsDisposed OrElse Not frm.Visible
                                 End Using
@@ -65,6 +66,9 @@ Namespace Forms
                                     Assert.Equal("Box", frm.txtBuyUnits.Text)
                                     Assert.Equal(12D, frm.nudBuyToStock.Value)
                                     Assert.Equal("MAIN", frm.cboDefaultLoc.Text)
+                                    Dim intRow As Integer = frm.flxPricing.FindRow("REGULAR", 1, frm.flxPricing.Cols("Pricelist").Index, False)
+                                    Assert.Equal(25D, CDec(frm.flxPricing(intRow, "Selling Price")))
+                                    Edit(frm.flxPricing, intRow, frm.flxPricing.Cols("Selling Price").Index, "30")
                                     frm.txtDescription.Text = "Gadget, large"
                                     frm.cboDefaultLoc.SelectedIndex = frm.cboDefaultLoc.Items.IndexOf("SHOP")
                                     frm.OK_Button.PerformClick()
@@ -102,6 +106,8 @@ Namespace Forms
                 For Each strLoc As String In {"MAIN:0", "SHOP:1"}
                     Assert.Equal("STOCK|" & strLoc.Split(":"c)(1), value("SELECT strAcctSet + '|' + CAST(CAST(bitDefault AS int) AS varchar) FROM tblInvExt WHERE strPartNumber = 'GAD-1' AND strLocName = '" & strLoc.Split(":"c)(0) & "'"))
                 Next
+                ' The card's price went to the REGULAR list's period (the session date's), one row kept up to date.
+                Assert.Equal("30|1", value("SELECT CAST(CAST(MAX(decSelling) AS int) AS varchar) + '|' + CAST(COUNT(*) AS varchar) FROM tblInvPrice WHERE strPartNumber = 'GAD-1' AND strPricelist = 'REGULAR' AND uidPriceBasedID = '5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13'"))
             End Using
         End Sub
 
