@@ -7,7 +7,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
-    ' The print and e-mail handlers did not come with the form, though the print and e-mail
+    ' The print, preview and e-mail handlers did not come with the form, though the print and e-mail
     ' batches (frmPrintBatchesREC, frmEmailBatchesREC) and the recurring entries (frmSalesREBulk)
     ' click them. They are written from the form's own data sets (uFillDataInvoice, uFillData),
     ' its form set, the delivery advice's print and the e-mail batch's GenerateInvoice. In frmSales
@@ -98,6 +98,20 @@ Partial Public Class frmSales
             rpt.PrintToPrinter(If(IsNumeric(txtNoCopies.Text), CInt(txtNoCopies.Text), 1), True, 0, 0)
             rpt.Close()
             SetOutputFlag("bitPrinted")
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
+    ''' <summary>The document on its form set's report in the Crystal viewer, as the stock pick's preview shows its own.</summary>
+    Private Sub mnuFilePreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFilePreview.Click, bmnuPreview.Click
+        If Not RecordBeforeOutput() Then Exit Sub
+        Try
+            Dim rpt As ReportDocument = SalesDocumentReport(New clFormsSets)
+            Dim frmR As New frmCrystalViewerCR(rpt, Nothing)
+            frmR.Text = Me.Text
+            frmR.cvrReportView.ReportSource = rpt
+            frmR.ShowDialog(Me)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         End Try
