@@ -51,7 +51,8 @@ Partial Friend Class frmPurchases
     ''' strFQVendNumber) onto a new document of the form's type, as LoadDocumentReOrder takes a
     ''' reorder's: the vendor's settings and tax code, each line at the quote's cost (the vendor's
     ''' own price when its currency differs from the customer's), the item's buy and stock units,
-    ''' then opened for editing through Adjust (its freehand branches) under the next number.
+    ''' then opened for editing through Adjust (its freehand branches) under the next number; an
+    ''' invoice's lines get their bins.
     ''' </summary>
     Private Sub LoadFreehandQuoteForConversion(ByVal DocNumber As String)
         Const Price As String = "CASE WHEN @SQFX = 1 AND V.decPrice IS NOT NULL THEN V.decPrice ELSE Q.decCost END"
@@ -78,6 +79,14 @@ Partial Friend Class frmPurchases
         blnPosted = True
         mnuEditAdjust_Click(Nothing, EventArgs.Empty)
         blnAdjustingPO = False : blnAdjustingRQ = False : blnAdjustingInv = False
+        ' An invoice's stock lines get their bins as LoadDocumentForConversion gives an order's lines
+        ' (Adjust skips them for freehand quotes), the quote standing as the lines' source document
+        ' (column 54): each line takes its receiving bin when its quantity is confirmed.
+        For intLine As Integer = 1 To flxPurchases.Rows.Count - 1
+            If TransactionType <> PurchaseType.PurchaseInvoice OrElse CInt(flxPurchases(intLine, 22)) = 5 Then Continue For
+            flxPurchases(intLine, 54) = DocNumber
+            getAllBinItems(CStr(flxPurchases(intLine, 1)), CStr(flxPurchases(intLine, 3)), CInt(flxPurchases(intLine, 60)), DocNumber)
+        Next
     End Sub
 End Class
 End Namespace

@@ -32,10 +32,10 @@ Namespace Forms
         End Function
 
         ''' <summary>The sample company with ten widgets in the main store; the session as the quote tests run it.</summary>
-        Private Function QuoteCompany() As String
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
+        Private Function QuoteCompany(ParamArray strExtraSql() As String) As String
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', '', 10, 0, 10, 0, 100, 0, 1)")
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', '', 10, 0, 10, 0, 100, 0, 1)"}.Concat(strExtraSql).ToArray())
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -184,6 +184,45 @@ Namespace Forms
             Assert.Equal("PO-000000001|Acme Supplies|WIDGET|3|10.00", strConverted)
             Assert.Equal("PO-000000001", strOrder)
             Assert.Equal("Acme Supplies|QS-000000001|3.0000|30.0000", Scalar(strCompany, "SELECT P.strVendName + '|' + P.strOrdFQDocID + '|' + CAST(D.decBuyQty AS varchar) + '|' + CAST(D.decLineTotExc AS varchar) FROM tblOrderDocP P INNER JOIN tblOrderDocPDT D ON P.strOrdPDocID = D.strOrdPDocID"))
+        End Sub
+
+        <Fact>
+        Public Sub QuoteConvertedIntoASupplierInvoiceIsRecordedIntoStock()
+            ' The purchases' stock set-up: a receiving bin for the widgets, a stock account set, a tender on account.
+            Dim strCompany As String = QuoteCompany(PurchasesTests.StockSetup.Skip(1).Take(5).Concat({"UPDATE tblInvExt SET strAcctSet = 'STOCK'"}).ToArray())
+            Dim strInvoice As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Quotes").Tag))
+                                    End Using
+                                    Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                                        RecordQuote(frm, True)
+                                        ' Convert AP's Purchase Invoice; the line's quantity confirmed, then Record.
+                                        frm.mnuPurchaseInvoice.PerformClick()
+                                    End Using
+                                    Using pi As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
+                                        Edit(pi.flxPurchases, 1, 4, "3")
+                                        pi.txtVendInvNo.Text = "ACME-9"
+                                        pi.txtShipTo.Text = "Main store"
+                                        pi.cboPayment.SelectedItem = "Account"
+                                        pi.btnRecord.PerformClick()
+                                        strInvoice = pi.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim picker = TryCast(dlg, frmInvVendorPicker)
+                                    If picker IsNot Nothing Then picker.OK_Button.PerformClick() : Return True
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' The first supplier invoice, for the quote's supplier; the three widgets received into stock at its cost.
+            Assert.Equal("Acme Supplies|ACME-9", Scalar(strCompany, "SELECT strVendName + '|' + strVendInvNo FROM tblInvoiceDocP WHERE strInvPDocID = '" & strInvoice & "'"))
+            Assert.Equal("13.0000|130.0000", Scalar(strCompany, "SELECT CAST(decOnHand AS varchar) + '|' + CAST(decValue AS varchar) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
         End Sub
 
     End Class
