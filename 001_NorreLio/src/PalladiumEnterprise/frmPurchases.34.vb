@@ -193,6 +193,8 @@ Partial Friend Class frmPurchases
         End If
         binExt.decIssueQty = decQty
         binExt.lngBinId = lngBinId
+        ' The bin a line is received into holds its stock (CheckBinQtyandRowIds counts these).
+        binExt.bitStockingBin = True
         ' Entries are matched on the grid row id from column 60, the part and the bin.
         Dim index As Integer = listInvBinExt.FindIndex(Function(x) x.intRowId = binExt.intRowId And x.strPartNumber = binExt.strPartNumber And x.strBinCode = binExt.strBinCode)
         ' When column 54 is blank, a match on part and bin from any row is accepted.

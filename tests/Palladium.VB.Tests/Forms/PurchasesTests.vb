@@ -286,6 +286,31 @@ Namespace Forms
             Assert.Equal("69.0000|69.0000", Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'DN-000000001'"))
         End Sub
 
+        <Fact>
+        Public Sub InvoiceTypedByHandFromThePanelRecordsIntoTheReceivingBin()
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup)
+            SignIn()
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                ' The AP panel's Purchases item; the vendor, five widgets typed (their quantity takes the receiving bin), Record.
+                Using panel As New frmMain_AP
+                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Purchases").Tag))
+                End Using
+                Using pi As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
+                    PickAcme(pi)
+                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
+                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 4, "5"), Function(dlg) False)
+                    pi.txtVendInvNo.Text = "ACME-9"
+                    pi.txtShipTo.Text = "Main store"
+                    pi.cboPayment.SelectedItem = "Account"
+                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal("PI-000000001", pi.txtDocNumber.Text)
+                End Using
+                mSystemVariables.MainForm = Nothing
+            End Using
+            Assert.Equal("5.0000|5.0000", Scalar(strCompany, "SELECT CAST(SUM(X.decOnHand) AS varchar) + '|' + (SELECT CAST(SUM(decQty) AS varchar) FROM tblInvoiceDocPDTBin) FROM tblInvExt X WHERE X.strPartNumber = 'WIDGET'"))
+        End Sub
+
     End Class
 
 End Namespace
