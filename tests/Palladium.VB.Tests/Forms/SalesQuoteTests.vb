@@ -42,6 +42,8 @@ Namespace Forms
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.dteCurrentYearBegan = #1/1/2026#
             mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            mSysVariables.dteLYStarted = #1/1/2025#
+            mSysVariables.dteLYEnded = #12/31/2025#
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
