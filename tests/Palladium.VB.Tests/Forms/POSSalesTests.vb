@@ -2,8 +2,7 @@
 ' drawer assigned to the user, against the sample company (CreateDB + InstallCompany) on the SQL
 ' Server stand-in; the drawer is assigned as the Cash Drawer form records it (a closed session of
 ' the day for Administrator, its tender Cash), the cash customer is the sample company's, and the
-' widget is stocked in MAIN with the revenue, stock and cost-of-sales accounts an item's posting
-' reads (the sample items carry none).
+' widget is stocked in MAIN.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -57,7 +56,6 @@ Namespace Forms
                 "INSERT INTO tblPOSDrTenderTypes (strDrawerName, strTenderTypeName, bitUsed) VALUES ('TILL1', 'Cash', 1)",
                 "INSERT INTO tblPOSDrs (strDrawerName, intStatus, strAssignedUser, dteSessionDate, uidSessionID, decOpenVal, decCurrentVal) VALUES ('TILL1', 0, 'Administrator', '2026-06-15', NEWID(), 100, 100)",
                 "UPDATE tblPOSOpts SET strCustName = 'Cash Customer', bitAutoPrint = 0",
-                "UPDATE tblInv SET intGLRevenue = '4000', intGLAsset = '1200', intGLExpCOGS = '5000' WHERE strPartNumber = 'WIDGET'",
                 "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 10, 0, 10, 0, 100, 0, 1)"}).ToArray())
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()

@@ -210,11 +210,9 @@ Namespace Forms
         <Fact>
         Public Sub DeliveryAdviceAgainstAnOrderIsRecordedAndReloaded()
             ' The AR panel's Delivery Advice: an order for Blue Bay (in the category the picker lists,
-            ' delivered on advices) picked on its Convert, recorded and reloaded by its number; the
-            ' company links a delivery advice account.
+            ' delivered on advices) picked on its Convert, recorded and reloaded by its number.
             Dim strCompany As String = StockedCompany(server)
-            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowDA = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'; " &
-                "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkDelAdvice, bitIsLinkedAccount) VALUES ('1250', 'Delivery Advice Accrual', 1, 1, 9, 'ZAR', 1, 1)", cn)
+            Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowDA = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'", cn)
                 cn.Open()
                 cmd.ExecuteNonQuery()
             End Using

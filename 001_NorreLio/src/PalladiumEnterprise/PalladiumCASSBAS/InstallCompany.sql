@@ -499,6 +499,7 @@ GO
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitBank, bitDefBank, bitIsLinkedAccount, bitRecon) VALUES ('1000', 'Bank Account', 1, 1, 2, 'ZAR', 1, 1, 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAR, bitIsLinkedAccount) VALUES ('1100', 'Accounts Receivable', 1, 1, 3, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitInventory) VALUES ('1200', 'Inventory', 1, 1, 5, 'ZAR', 1);
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkDelAdvice, bitIsLinkedAccount) VALUES ('1250', 'Delivery Advice Accrual', 1, 1, 9, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkPrePay, bitIsLinkedAccount) VALUES ('1300', 'Vendor Prepayments', 1, 1, 9, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1400', 'VAT Input', 1, 1, 9, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAP, bitIsLinkedAccount) VALUES ('2000', 'Accounts Payable', 2, 1, 13, 'ZAR', 1, 1);
@@ -509,7 +510,7 @@ INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccC
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('4000', 'Sales', 4, 1, 30, 'ZAR');
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkPurDisc, bitIsLinkedAccount) VALUES ('4100', 'Purchase Discounts', 4, 1, 32, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('5000', 'Cost of Sales', 5, 1, 35, 'ZAR');
-INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR');
+INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAssCosts, bitIsLinkedAccount) VALUES ('6000', 'General Expenses', 5, 1, 37, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkSalesDisc, bitIsLinkedAccount) VALUES ('6100', 'Sales Discounts', 5, 1, 36, 'ZAR', 1, 1);
 INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkAdjWriteOff, bitIsLinkedAccount) VALUES ('6200', 'Stock Adjustments', 5, 1, 37, 'ZAR', 1, 1);
 -- Customers pay in cash into the bank account (the receipts' Paid By list, and the sales
@@ -546,6 +547,8 @@ INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, st
 VALUES ('GADGET', 'Gadget', 1, 'GEN', '5000', 'Each', 'Each', 'Each', 1, 1, 25, 0, GETDATE());
 INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, strBuyUnit, strStockUnit, strSellUnit, decBuyToStock, decSellFromStock, decLastPPUnit, bitInactive, dteLastUpdated)
 VALUES ('INSTALL', 'Installation', 4, 'GEN', '4000', 'Hour', 'Hour', 'Hour', 1, 1, 0, 0, GETDATE());
+-- The stock items' revenue, stock and cost-of-sales accounts, which their sales post to.
+UPDATE tblInv SET intGLRevenue = '4000', intGLAsset = '1200', intGLExpCOGS = '5000' WHERE intType = 1;
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('WIDGET', 'Acme Supplies', 'AC-W1', 'Widget', 0, 10, 1);
 INSERT INTO tblInvVend (strPartNumber, strVendName, strItemCode, strItemDesc, intWarrantyDays, decPrice, bitPreferred) VALUES ('GADGET', 'Acme Supplies', 'AC-G1', 'Gadget', 0, 25, 1);
 -- The items' texts the sales lines read (blank, as the item form saves them), their default sale quantity and regular selling prices, their category's margin alert, and the customers on that price list with the settings the sales and receipts forms read.
