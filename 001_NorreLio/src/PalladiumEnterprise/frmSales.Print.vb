@@ -7,7 +7,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
-    ' The print, preview and e-mail handlers did not come with the form, though the print and e-mail
+    ' The print, delivery note, preview and e-mail handlers did not come with the form, though the print and e-mail
     ' batches (frmPrintBatchesREC, frmEmailBatchesREC) and the recurring entries (frmSalesREBulk)
     ' click them. They are written from the form's own data sets (uFillDataInvoice, uFillData),
     ' its form set, the delivery advice's print and the e-mail batch's GenerateInvoice. In frmSales
@@ -24,9 +24,10 @@ Partial Public Class frmSales
     ''' <summary>
     ''' The document on its form set's report: an invoice or credit note on the invoice form
     ''' (dsInvoice), an order, quote or credit request on its own form (dsSales), with the company's
-    ''' details by position (column 6 unused) and the customer's VAT number.
+    ''' details by position (column 6 unused) and the customer's VAT number. A delivery note is the
+    ''' invoice's data set (with its kits' delivery-note lines) on the form set's delivery note form.
     ''' </summary>
-    Private Function SalesDocumentReport(ByVal FormSet As clFormsSets) As ReportDocument
+    Private Function SalesDocumentReport(ByVal FormSet As clFormsSets, Optional ByVal blnDeliveryNote As Boolean = False) As ReportDocument
         If blnTaxCodeChanged Then Throw New InvalidUserOperationException("Tax Codes have been amended within the Tax Code Update Function." & vbCrLf & vbCrLf & "This Document needs to be Adjusted before Printing can be Actioned.")
         If cn.State <> ConnectionState.Open Then cn.Open()
         Try
@@ -35,7 +36,7 @@ Partial Public Class frmSales
                 Case SalesType.SalesOrder : strForm = FormSet.SO : ds = uFillData(mSysVariables.PL_LogoAROrders)
                 Case SalesType.Quote : strForm = FormSet.QS : ds = uFillData(mSysVariables.PL_LogoARQuotes)
                 Case SalesType.CreditRequest : strForm = FormSet.CR : ds = uFillData(mSysVariables.PL_LogoAROrders)
-                Case Else : strForm = FormSet.INV : ds = uFillDataInvoice(mSysVariables.PL_LogoARInvoices)
+                Case Else : strForm = If(blnDeliveryNote, FormSet.DN, FormSet.INV) : ds = uFillDataInvoice(mSysVariables.PL_LogoARInvoices, blnDeliveryNote)
             End Select
             If ds.Tables(0).Rows.Count = 0 Then Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             Dim rpt As New ReportDocument
@@ -76,6 +77,19 @@ Partial Public Class frmSales
         End Try
     End Sub
 
+    ''' <summary>Prints the report on the given printer (the report's own when none is set), in the copies asked for.</summary>
+    Private Sub PrintSalesReport(ByVal rpt As ReportDocument, ByVal strPrinter As String)
+        If Len(strPrinter) > 0 Then
+            Try
+                rpt.PrintOptions.PrinterName = strPrinter
+            Catch ex As Exception
+                Throw New InvalidPrinterException(strPrinter)
+            End Try
+        End If
+        rpt.PrintToPrinter(If(IsNumeric(txtNoCopies.Text), CInt(txtNoCopies.Text), 1), True, 0, 0)
+        rpt.Close()
+    End Sub
+
     Private Sub mnuFilePrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFilePrint.Click, bmnuPrint.Click, bmnuPrintMain.ButtonClick
         If Not RecordBeforeOutput() Then Exit Sub
         Try
@@ -88,16 +102,19 @@ Partial Public Class frmSales
                 Case SalesType.CreditRequest : strPrinter = FormSet.PrinterCR
                 Case Else : strPrinter = FormSet.PrinterIN
             End Select
-            If Len(strPrinter) > 0 Then
-                Try
-                    rpt.PrintOptions.PrinterName = strPrinter
-                Catch ex As Exception
-                    Throw New InvalidPrinterException(strPrinter)
-                End Try
-            End If
-            rpt.PrintToPrinter(If(IsNumeric(txtNoCopies.Text), CInt(txtNoCopies.Text), 1), True, 0, 0)
-            rpt.Close()
+            PrintSalesReport(rpt, strPrinter)
             SetOutputFlag("bitPrinted")
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
+    ''' <summary>The invoice's delivery note on the form set's delivery note form and printer (the item is enabled for invoices only).</summary>
+    Private Sub mnuFileDeliveryNote_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFileDeliveryNote.Click, bmnuDeliveryNote.Click
+        If Not RecordBeforeOutput() Then Exit Sub
+        Try
+            Dim FormSet As New clFormsSets
+            PrintSalesReport(SalesDocumentReport(FormSet, True), FormSet.PrinterDN)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         End Try

@@ -1,4 +1,4 @@
-' 001's sales documents printed, previewed and e-mailed (frmSales' File ▸ Print, Preview and Email): a recorded
+' 001's sales documents printed, previewed and e-mailed (frmSales' File ▸ Print, Delivery Note, Preview and Email): a recorded
 ' invoice goes onto the form set's invoice report with its data set filled. Against the sample
 ' company on the SQL Server stand-in; rendering stops at the Crystal stand-in (no .rpt came).
 Imports System.Windows.Forms
@@ -39,6 +39,7 @@ Namespace Forms
                                         frm.btnRecord.PerformClick()
                                         Assert.Equal("IN-000000001", frm.txtDocNumber.Text)
                                         frm.mnuFilePrint.PerformClick()
+                                        frm.mnuFileDeliveryNote.PerformClick()
                                         frm.mnuFileEmail.PerformClick()
                                         frm.mnuFilePreview.PerformClick()
                                     End Using
@@ -51,8 +52,9 @@ Namespace Forms
                                 End Function)
                 mSystemVariables.MainForm = Nothing
             End Using
-            ' The invoice's data set was filled (a blank one is refused first), then its form set's invoice form is loaded.
-            Assert.Equal(3, lstErrors.Count)
+            ' The invoice's data set was filled (a blank one is refused first), then its form set's invoice
+            ' (or delivery note) form is loaded.
+            Assert.Equal(4, lstErrors.Count)
             Assert.All(lstErrors, Sub(s) Assert.StartsWith("Load report failed", s))
         End Sub
 
