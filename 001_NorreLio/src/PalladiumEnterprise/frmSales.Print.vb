@@ -7,7 +7,7 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class frmSales
     Inherits System.Windows.Forms.Form
 
-    ' The print, delivery note, preview and e-mail handlers did not come with the form, though the print and e-mail
+    ' The print, delivery note, voucher, preview and e-mail handlers did not come with the form, though the print and e-mail
     ' batches (frmPrintBatchesREC, frmEmailBatchesREC) and the recurring entries (frmSalesREBulk)
     ' click them. They are written from the form's own data sets (uFillDataInvoice, uFillData),
     ' its form set, the delivery advice's print and the e-mail batch's GenerateInvoice. In frmSales
@@ -77,8 +77,8 @@ Partial Public Class frmSales
         End Try
     End Sub
 
-    ''' <summary>Prints the report on the given printer (the report's own when none is set), in the copies asked for.</summary>
-    Private Sub PrintSalesReport(ByVal rpt As ReportDocument, ByVal strPrinter As String)
+    ''' <summary>Prints the report on the given printer (the report's own when none is set), in intCopies copies (by default those asked for on the form).</summary>
+    Private Sub PrintSalesReport(ByVal rpt As ReportDocument, ByVal strPrinter As String, Optional ByVal intCopies As Integer = 0)
         If Len(strPrinter) > 0 Then
             Try
                 rpt.PrintOptions.PrinterName = strPrinter
@@ -86,7 +86,8 @@ Partial Public Class frmSales
                 Throw New InvalidPrinterException(strPrinter)
             End Try
         End If
-        rpt.PrintToPrinter(If(IsNumeric(txtNoCopies.Text), CInt(txtNoCopies.Text), 1), True, 0, 0)
+        If intCopies = 0 Then intCopies = If(IsNumeric(txtNoCopies.Text), CInt(txtNoCopies.Text), 1)
+        rpt.PrintToPrinter(intCopies, True, 0, 0)
         rpt.Close()
     End Sub
 
@@ -117,6 +118,35 @@ Partial Public Class frmSales
             PrintSalesReport(SalesDocumentReport(FormSet, True), FormSet.PrinterDN)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Voucher Codes ▸ Print prints the invoice's vouchers not printed yet and marks them printed;
+    ''' Reprint prints those already printed (uFillDataInvoiceVouchers matches bitPrinted), on the
+    ''' form set's voucher form and printer, one copy.
+    ''' </summary>
+    Private Sub PrintToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click, ReprintToolStripMenuItem.Click
+        If Not RecordBeforeOutput() Then Exit Sub
+        Dim blnReprint As Boolean = sender Is ReprintToolStripMenuItem
+        Try
+            Dim FormSet As New clFormsSets
+            Dim ds As dsInvoiceVouchers = uFillDataInvoiceVouchers(blnReprint)
+            If ds.tblInvoiceDocDTVouchers.Rows.Count = 0 Then Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
+            Dim rpt As New ReportDocument
+            rpt.Load(FormSet.Voucher, OpenReportMethod.OpenReportByTempCopy)
+            rpt.SetDataSource(ds)
+            PrintSalesReport(rpt, FormSet.PrinterVoucher, 1)
+            If Not blnReprint Then
+                If cn.State <> ConnectionState.Open Then cn.Open()
+                Dim cmd As New SqlCommand("UPDATE tblInvoiceDocDTVouchers SET bitPrinted = 1 WHERE strInvDocID = @SQDocID", cn)
+                cmd.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
+                cmd.ExecuteNonQuery()
+            End If
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
     End Sub
 

@@ -1,4 +1,4 @@
-' 001's sales documents printed, previewed and e-mailed (frmSales' File ▸ Print, Delivery Note, Preview and Email): a recorded
+' 001's sales documents printed, previewed and e-mailed (frmSales' File ▸ Print, Delivery Note, Preview and Email, Voucher Codes ▸ Print): a recorded
 ' invoice goes onto the form set's invoice report with its data set filled. Against the sample
 ' company on the SQL Server stand-in; rendering stops at the Crystal stand-in (no .rpt came).
 Imports System.Windows.Forms
@@ -19,8 +19,12 @@ Namespace Forms
 
         <Fact>
         Public Sub RecordedInvoiceIsPrintedAndEmailedOnTheInvoiceForm()
-            ' Blue Bay on account; the company's delivery-day check is set to Ignore (2).
-            SalesTests.StockedCompany(server, "UPDATE tblCoOpts SET intARConfirmDelDtOnSaleDoc = 2")
+            ' Blue Bay on account; the company's delivery-day check is set to Ignore (2). The widget sells
+            ' with a voucher code; the invoice's voucher line is the one a voucher supplier would add (no code writes it).
+            SalesTests.StockedCompany(server, "UPDATE tblCoOpts SET intARConfirmDelDtOnSaleDoc = 2",
+                "INSERT INTO tblVoucherCodes (strVoucherCode, strDescription, decRetailValue) VALUES ('AIR10', 'Airtime 10', 10)",
+                "UPDATE tblInv SET strVoucherCode = 'AIR10' WHERE strPartNumber = 'WIDGET'",
+                "INSERT INTO tblInvoiceDocDTVouchers (strInvDocID, intLineNo, bitPrinted) VALUES ('IN-000000001', 1, 0)")
             Dim lstErrors As New List(Of String)
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -40,6 +44,7 @@ Namespace Forms
                                         Assert.Equal("IN-000000001", frm.txtDocNumber.Text)
                                         frm.mnuFilePrint.PerformClick()
                                         frm.mnuFileDeliveryNote.PerformClick()
+                                        frm.PrintToolStripMenuItem.PerformClick()
                                         frm.mnuFileEmail.PerformClick()
                                         frm.mnuFilePreview.PerformClick()
                                     End Using
@@ -53,8 +58,8 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
             ' The invoice's data set was filled (a blank one is refused first), then its form set's invoice
-            ' (or delivery note) form is loaded.
-            Assert.Equal(4, lstErrors.Count)
+            ' (delivery note, voucher) form is loaded.
+            Assert.Equal(5, lstErrors.Count)
             Assert.All(lstErrors, Sub(s) Assert.StartsWith("Load report failed", s))
         End Sub
 

@@ -4858,7 +4858,8 @@ GO
 
 CREATE TABLE [dbo].[tblInvoiceDocDTVouchers] (
     [strInvDocID] nvarchar(100) NULL,
-    [intLineNo] int NULL
+    [intLineNo] int NULL,
+    [bitPrinted] bit NULL DEFAULT 0
 )
 GO
 
