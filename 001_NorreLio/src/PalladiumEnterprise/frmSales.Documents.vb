@@ -203,9 +203,9 @@ Partial Public Class frmSales
             Dim cmdLine As New SqlClient.SqlCommand("INSERT INTO tblInvoiceDocDT (strPartNumber, strInvDocID, intLineNo, bitDiscountTax, strPartExtendedDesc, decStockQty, strLocation, strPartDesc, decLineTotInc, strTaxCode, " &
                 "bitDelCost, decQty, decLineTotExc, decCOGS, intType, strSalesName, decLineTaxAmt, strCurrency, decPriceEaExc, strUnit, decPriceEaInc, decLineDiscAmt, bitIsForeign, " &
                 "decPriceEaExcF, decLineDiscAmtF, decLineTaxAmtF, decTotIncTaxF, strInvField1, strInvField2, strInvField3, strInvField4, strInvField5, strInvField6, " &
-                "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, decLineTotExcF, strStockUnit) " &
+                "strLineField1, strLineField2, strLineField3, strLineField4, strLineField5, strLineField6, strLineField7, strLineField8, strLineField9, strLineField10, strLineField11, strLineField12, decLineTotExcF, strStockUnit, strOrdDADocID, intDALineNo) " &
                 "VALUES (@SQPart, @SQDoc, @SQLine, 0, @SQExtDesc, @SQStockQty, @SQLoc, @SQDesc, @SQTotInc, @SQTaxCode, 0, @SQQty, @SQTotExc, 0, @SQType, @SQSales, @SQTax, @SQCurrency, @SQPriceExc, @SQUnit, @SQPriceInc, @SQDiscAmt, @SQForeign, " &
-                "@SQPriceExcF, @SQDiscAmtF, @SQTaxF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, @SQTotExcF, @SQStockUnit)", cn, Trans)
+                "@SQPriceExcF, @SQDiscAmtF, @SQTaxF, @SQTotIncF, @SQI1, @SQI2, @SQI3, @SQI4, @SQI5, @SQI6, @SQL1, @SQL2, @SQL3, @SQL4, @SQL5, @SQL6, @SQL7, @SQL8, @SQL9, @SQL10, @SQL11, @SQL12, @SQTotExcF, @SQStockUnit, @SQDA, @SQDALine)", cn, Trans)
             Dim dicTax As New Dictionary(Of String, Decimal)
             Dim intLine As Integer = 0
             For r As Integer = 1 To flxSales.Rows.Count - 1
@@ -252,8 +252,22 @@ Partial Public Class frmSales
                     Next
                     .AddWithValue("@SQTotExcF", If(blnIsForeign, decTotExc, 0D))
                     .AddWithValue("@SQStockUnit", CStr(flxSales(r, COL_UNIT_BACKUP)))
+                    .AddWithValue("@SQDA", CStr(flxSales(r, SalesGridCols.StrDADocNum)))
+                    .AddWithValue("@SQDALine", CInt(Val(flxSales(r, SalesGridCols.DALineNo))))
                 End With
                 cmdLine.ExecuteNonQuery()
+
+                ' A line converted from a delivery advice (StrDADocNum and DALineNo, as LoadDAForConversion
+                ' puts them) takes its quantity off the advice, which is cleared once nothing is left on it.
+                If Not blnCredit AndAlso Len(CStr(flxSales(r, SalesGridCols.StrDADocNum))) > 0 Then
+                    Dim cmdDA As New SqlClient.SqlCommand("UPDATE tblOrderDocDADT SET decDAQtyRemain = decDAQtyRemain - @SQQty, decStockDAQtyRemain = decStockDAQtyRemain - @SQStockQty WHERE strOrdDADocID = @SQDA AND intLineNo = @SQLine; " &
+                        "UPDATE tblOrderDocDA SET bitCleared = 1 WHERE strOrdDADocID = @SQDA AND NOT EXISTS (SELECT 1 FROM tblOrderDocDADT WHERE strOrdDADocID = @SQDA AND decStockDAQtyRemain <> 0)", cn, Trans)
+                    cmdDA.Parameters.AddWithValue("@SQQty", decQty)
+                    cmdDA.Parameters.AddWithValue("@SQStockQty", decStockQty)
+                    cmdDA.Parameters.AddWithValue("@SQDA", CStr(flxSales(r, SalesGridCols.StrDADocNum)))
+                    cmdDA.Parameters.AddWithValue("@SQLine", CInt(flxSales(r, SalesGridCols.DALineNo)))
+                    cmdDA.ExecuteNonQuery()
+                End If
 
                 ' A line converted from a sales order (its number in StrSODocNum, its order line in
                 ' column 0, as LoadDocumentForConversion puts them) takes its quantity off the order.

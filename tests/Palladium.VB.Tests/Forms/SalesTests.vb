@@ -268,6 +268,46 @@ Namespace Forms
         End Sub
 
         <Fact>
+        Public Sub DeliveryAdviceConvertedOntoAnInvoiceIsPosted()
+            ' The advice recorded as above, picked on the invoice's File ▸ Convert DA and recorded.
+            DeliveryAdviceAgainstAnOrderIsRecordedAndReloaded()
+            Dim strCompany As String = mSysVariables.PL_CurrentConnectionString, strInvoice As String = Nothing
+            Using main As New frmMain
+                mSystemVariables.MainForm = main
+                DialogPlay.Play(Sub()
+                                    Using panel As New frmMain_AR
+                                        OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Sales").Tag))
+                                    End Using
+                                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                                        frm.mnuFileConvertDA.PerformClick()
+                                        frm.btnRecord.PerformClick()
+                                        strInvoice = frm.txtDocNumber.Text
+                                    End Using
+                                End Sub,
+                                Function(dlg)
+                                    Dim picker As frmSalesDocPicker = TryCast(dlg, frmSalesDocPicker)
+                                    If picker IsNot Nothing Then
+                                        If picker.flxPicker.Rows.Count < 2 Then Return False
+                                        picker.flxPicker(1, 0) = True
+                                        picker.GetType().GetMethod("flxPicker_AfterEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(picker, {picker.flxPicker, New C1.Win.C1FlexGrid.RowColEventArgs(1, 0)})
+                                        picker.OK_Button.PerformClick()
+                                        Return True
+                                    End If
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                mSystemVariables.MainForm = Nothing
+            End Using
+            ' 2 × 20.00 + 15 % tax on the customer's account; the widgets already left stock on the
+            ' advice, which is cleared: nothing of it is left to invoice again.
+            Assert.Equal("46.00", Scalar(strCompany, "SELECT CAST(decTotal AS decimal(19,2)) FROM tblInvoiceDoc WHERE strInvDocID = '" & strInvoice & "'"))
+            Assert.Equal("1|0.0000", Scalar(strCompany, "SELECT CAST(CAST(bitCleared AS int) AS varchar(1)) + '|' + (SELECT CAST(SUM(decStockDAQtyRemain) AS varchar(20)) FROM tblOrderDocDADT) FROM tblOrderDocDA"))
+            Assert.Equal("46.00", Scalar(strCompany, "SELECT CAST(decBalDue AS decimal(19,2)) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders'"))
+            Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+        End Sub
+
+        <Fact>
         Public Sub QuoteTransferredOntoAnInvoiceIsPosted()
             ' A freehand quote (the AR panel's Quotes) for three widgets at 20.00, taken onto an invoice by its Transfer AR.
             Dim strCompany As String = StockedCompany(server)
