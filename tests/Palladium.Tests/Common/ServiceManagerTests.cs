@@ -12,6 +12,14 @@ using Xunit;
 
 namespace Palladium.Tests.Common
 {
+    // Its HTTP listener runs on its own, after the other collections: beside the SQL Server fixture
+    // starting its process, Mono's test host crashed now and then.
+    [CollectionDefinition("ServiceManager", DisableParallelization = true)]
+    public class ServiceManagerCollection
+    {
+    }
+
+    [Collection("ServiceManager")]
     public class ServiceManagerTests
     {
         [Fact]
