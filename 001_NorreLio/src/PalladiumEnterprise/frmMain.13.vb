@@ -200,6 +200,36 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' Loads the company's financial year from tblCompany on cn, as clGLEntry.CheckFinancialYears
+    ''' reads it, and sets the session date as the year end sets it: today when it lies between the
+    ''' earliest allowed date and the year end, the earliest allowed date when today is before it,
+    ''' else the year end. With no row the held dates stay. A closed cn is opened and closed again.
+    ''' </summary>
+    Friend Shared Sub LoadSessionDates()
+        Dim blnOpened As Boolean = cn.State <> ConnectionState.Open
+        If blnOpened Then cn.Open()
+        Try
+            Using dr As SqlDataReader = New SqlCommand("SELECT dteEarliestTran, dteYearEnds, dteYearStarts, dteLYStarted, dteLYEnded FROM tblCompany", cn).ExecuteReader()
+                If Not dr.Read() Then Exit Sub
+                mSysVariables.dteEarliestAllowed = CDate(dr(0))
+                mSysVariables.dteCurrentYearEnds = CDate(dr(1))
+                mSysVariables.dteCurrentYearBegan = CDate(dr(2))
+                mSysVariables.dteLYStarted = CDate(dr(3))
+                mSysVariables.dteLYEnded = CDate(dr(4))
+            End Using
+            If Date.Today < mSysVariables.dteEarliestAllowed.Date Then
+                mSysVariables.dteSessionDate = mSysVariables.dteEarliestAllowed
+            ElseIf Date.Today <= mSysVariables.dteCurrentYearEnds.Date Then
+                mSysVariables.dteSessionDate = Date.Today
+            Else
+                mSysVariables.dteSessionDate = mSysVariables.dteCurrentYearEnds
+            End If
+        Finally
+            If blnOpened Then cn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The company database must be one the server lists and the login may use; otherwise the
     ''' switch goes back to the company open before.
     ''' </summary>

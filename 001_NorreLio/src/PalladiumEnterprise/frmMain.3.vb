@@ -21,12 +21,10 @@ Namespace NorreLio.PalladiumEnterprise
             mySplForm.Show()
             mySplForm.lblWaitText.Text = "Checking Product Registration..."
 
-#If Not Debug Then
             Dim app As New System.Windows.Application
             ' WPF then ends only on an explicit Shutdown call, so closing hosted WPF windows does
             ' not stop the application.
             app.ShutdownMode = System.Windows.ShutdownMode.OnExplicitShutdown
-#End If
             Global.Palladium.ViewModels.YodleeIntegrationViewModel.ConfigureDurableLinkingServices()
             ' Lets the splash screen paint before the constructor returns.
             Application.DoEvents()

@@ -273,6 +273,7 @@ Partial Public Class frmMain
                 cn.Open()
             End If
             mSysVariables.PL_UserSettings = New clUserSet(cn, mSystemVariables.PL_oCurrentUser.IsDefaultUser, mSystemVariables.PL_oCurrentUser.UserName)
+            LoadSessionDates()
             'Get global transaction options
             Dim cmdOptions As New SqlCommand("SELECT bitTransFuture FROM tblCoOpts", cn)
             Dim blnFutureOn As Boolean = cmdOptions.ExecuteScalar()

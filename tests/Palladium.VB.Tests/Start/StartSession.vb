@@ -1,0 +1,73 @@
+' The program's own start, run as a user runs it: the saved server settings point at the test's
+' SQL Server stand-in and the company is the last one used; frmMain is made and shown, so its Load
+' runs the start, and the start's dialogs are answered as a user answers them.
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports NorreLio.Palladium.Common.Settings
+Imports NorreLio.PalladiumEnterprise
+Imports Palladium.VB.Tests.Forms
+Imports Palladium.VB.Tests.Settings
+
+Namespace Start
+
+    Friend NotInheritable Class StartSession
+
+        Private Const strServersKey As String = "Software\Palladium\Servers"
+        Private Const strOptionsKey As String = "Software\Palladium\Palladium"
+
+        ''' <summary>
+        ''' Starts the program on the company (a connection string the fixture made): demonstration
+        ''' mode at the registration dialog, Administrator with the password admin at the login, and
+        ''' the landing page's error dialogs closed. Returns frmMain with the session the start set.
+        ''' The registry keys written for the start are removed afterwards.
+        ''' </summary>
+        Friend Shared Function Start(ByVal server As SqlServerFixture, ByVal strCompany As String) As frmMain
+            Dim csb As New SqlConnectionStringBuilder(strCompany)
+            Try
+                Dim oServers As New clServerSet(clServerSet.PalladiumApplication.Palladium)
+                For i As Integer = 0 To oServers.Count - 1
+                    oServers.Server(i).ActiveServer = False
+                Next
+                oServers.Add(New clServerSetDT With {.ServerName = "StartSession", .ServerLocation = "127.0.0.1", .Port = CStr(server.Port),
+                             .UserName = csb.UserID, .Password = csb.Password, .ActiveServer = True})
+                oServers.SaveSettings()
+                Dim oOptions As New clGlobalSet(clGlobalSet.PalladiumApplication.Palladium) With {.LastUsedDatabase = csb.InitialCatalog.Substring(Len("paldb"))}
+                oOptions.SaveSettings()
+
+                ' The program starts with no window open (the switch refuses to run while one is):
+                ' windows earlier tests left open go.
+                For Each frmLeft As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                    frmLeft.Dispose()
+                Next
+                Dim main As New frmMain
+                DialogPlay.Play(Sub() main.Show(),
+                    Function(dlg)
+                        If TypeOf dlg Is frmSplashNotReg Then
+                            Dim frmNotReg As frmSplashNotReg = DirectCast(dlg, frmSplashNotReg)
+                            frmNotReg.optDemo.Checked = True
+                            frmNotReg.cmdContinue.PerformClick()
+                        ElseIf TypeOf dlg Is frmSplashUsers Then
+                            Dim frmLogin As frmSplashUsers = DirectCast(dlg, frmSplashUsers)
+                            frmLogin.lvwUsers.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Administrator").Selected = True
+                            frmLogin.txtPassword.Text = "admin"
+                            frmLogin.cmdLogin.PerformClick()
+                        ElseIf TypeOf dlg Is frmErrorDialog AndAlso {"System.TypeLoadException", "System.NullReferenceException"}.Contains(DirectCast(dlg, frmErrorDialog).txtErrorResolve.Text) Then
+                            ' The landing page's WPF resources are not in the stand-ins (a
+                            ' TypeLoadException), then the start goes on with the page it could not make.
+                            DirectCast(dlg, frmErrorDialog).OK_Button.PerformClick()
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function)
+                Return main
+            Finally
+                Registry.CurrentUser.DeleteSubKeyTree(strServersKey, False)
+                Registry.CurrentUser.DeleteSubKeyTree(strOptionsKey, False)
+            End Try
+        End Function
+
+    End Class
+
+End Namespace
