@@ -68,6 +68,30 @@ Namespace Start
             End Try
         End Function
 
+        ''' <summary>
+        ''' Shows the module panel of that name in frmMain as the landing page's OpenWinform makes it
+        ''' (a borderless child filling the area). frmMain is hidden for the landing page, so the
+        ''' panel's Load is raised as its showing would raise it.
+        ''' </summary>
+        Friend Shared Function OpenPanel(ByVal main As frmMain, ByVal strPanel As String) As Form
+            Dim panel As Form = CType(Activator.CreateInstance(Global.Palladium.ViewModels.HelperClasses.CommonFunction.GetPalladiumWinForm(strPanel)), Form)
+            panel.TopLevel = False
+            panel.FormBorderStyle = FormBorderStyle.None
+            panel.Dock = DockStyle.Fill
+            main.pnlMain.Controls.Add(panel)
+            panel.Show()
+            GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, {EventArgs.Empty})
+            Return panel
+        End Function
+
+        ''' <summary>Double-clicks the panel's item of that text, as the user opens it.</summary>
+        Friend Shared Sub DoubleClick(ByVal panel As Form, ByVal strItem As String)
+            Dim lvwMenu As ListView = CType(panel.Controls.Find("lvwMenu", True).Single(), ListView)
+            Dim h As IntPtr = lvwMenu.Handle ' Mono selects a list's item once the list has its window
+            lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = strItem).Selected = True
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lvwMenu, {EventArgs.Empty})
+        End Sub
+
     End Class
 
 End Namespace
