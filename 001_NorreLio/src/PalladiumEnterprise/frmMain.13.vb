@@ -17,6 +17,10 @@ Partial Public Class frmMain
     ''' window as it is.
     ''' </summary>
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' The user's application-data folders the program's forms and error log write into.
+        For Each strFolder As String In {"Palladium", IO.Path.Combine("Palladium", "XML"), "Obberen"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), strFolder))
+        Next
         mSystemVariables.MainForm = Me
         Me.Text = Application.ProductName
         mThreadB.StartThreadB()
