@@ -1,6 +1,7 @@
 ' The start loads the session's dates from the company (frmMain.LoadSessionDates, called by
 ' SwitchComapny): the financial year as tblCompany holds it and the session date, today while the
 ' year holds it, else the year end.
+Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Forms
@@ -23,6 +24,27 @@ Namespace Start
                 Assert.Equal({#1/1/2026#, #12/31/2026#, #1/1/2025#, #12/31/2025#, #1/1/2025#, Date.Today, Date.Today},
                              {mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, mSysVariables.dteLYStarted, mSysVariables.dteLYEnded,
                               mSysVariables.dteEarliestAllowed, mSysVariables.dteSessionDate, mSysVariables.dteMaximumAllowed})
+
+                ' The AR panel: a new customer saves (the lists refreshed after it read the year)
+                ' and the Sales item's invoice is dated today.
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Customers"), Function(dlg) False)
+                Using frm As frmCustomers = Application.OpenForms.OfType(Of frmCustomers)().Single()
+                    DialogPlay.Play(AddressOf frm.btnNew.PerformClick,
+                        Function(dlg)
+                            Dim card As frmCustomer = TryCast(dlg, frmCustomer)
+                            If card Is Nothing Then Return False
+                            card.txtCustNumber.Text = "NWR001"
+                            card.txtCustomerName.Text = "Northwind Retail"
+                            card.cmdOk.PerformClick()
+                            Return True
+                        End Function)
+                    Assert.Contains("NWR001", frm.lvwCustomers.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                End Using
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+                Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                    Assert.Equal(Date.Today, frm.dtpDocDate.Value.Date)
+                End Using
             End Using
         End Sub
 
