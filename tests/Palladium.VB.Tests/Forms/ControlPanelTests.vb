@@ -20,10 +20,6 @@ Namespace Forms
 
         ''' <summary>The panel as frmMain shows it for the session's user; runs the item tagged strTag as a double-click does.</summary>
         Private Shared Sub RunItem(ByVal strTag As String, ByVal [step] As Func(Of Form, Boolean), Optional ByVal blnExclusive As Boolean = False)
-            ' The WPF application frmMain's constructor makes (in a release build), whose window list the items read.
-            Dim wpfApp As Type = Type.GetType("System.Windows.Application, PresentationFramework, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35", True)
-            Dim blnMade As Boolean = wpfApp.GetProperty("Current").GetValue(Nothing) Is Nothing
-            If blnMade Then Activator.CreateInstance(wpfApp)
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             ' The session the program's start records for its user, which an item checks first (a test run before may have left one).
             Dim strSessionUser As String = Global.Palladium.ViewModels.HelperClasses.CommonProperties.PL_oCurrentUser.UserName
@@ -61,7 +57,6 @@ Namespace Forms
                                 End Sub, [step])
                 mSystemVariables.MainForm = Nothing
             End Using
-            If blnMade Then wpfApp.GetProperty("Current").GetSetMethod(True)?.Invoke(Nothing, {Nothing}) ' the tests after it run without one, as before
         End Sub
 
         <Fact>

@@ -37,8 +37,6 @@ Namespace Forms
             mSysVariables.dteSessionDate = #6/15/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
-            ' The program's start makes the WPF application the panels' session check looks through.
-            If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
             ' No login ran here, so no user session was started (a start test's session is not this company's).
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
@@ -129,7 +127,6 @@ Namespace Forms
             mSysVariables.dteSessionDate = #6/15/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
-            If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
             Dim strShown As String = Nothing

@@ -57,8 +57,6 @@ Namespace Forms
         Public Sub IssuingAJobsComponentTakesItFromStockAndDebitsWorkInProgress()
             Dim strCompany As String = CreateWIPCompany()
             Dim lstMessages As New List(Of String)
-            ' The program's start makes the WPF application the panels' session check looks through.
-            If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
             Using main As New frmMain
                 mSystemVariables.MainForm = main

@@ -28,7 +28,6 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.dteCurrentYearEnds = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
-            If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
             Dim strAll As String = Nothing, strWC2 As String = Nothing

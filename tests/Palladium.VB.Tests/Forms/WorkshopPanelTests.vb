@@ -32,8 +32,6 @@ Namespace Forms
             mSysVariables.dteEarliestAllowed = #1/1/2026#
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
-            ' The program's start makes the WPF application the panels' session check looks through.
-            If System.Windows.Application.Current Is Nothing Then Dim wpf As New System.Windows.Application()
             ' No login ran here, so no user session was started (a start test's session is not this company's).
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
