@@ -24,11 +24,7 @@ Namespace Forms
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "INSERT INTO tblJournal (dteJournalDate, intEntryType, intModule, strComment, strSource) VALUES ('2026-06-01', 1, 2, 'Invoice', 'INV-000000001'), ('2026-06-10', 5, 2, 'Receipt', 'RC-000000001')",
                 "INSERT INTO tblJournalEnt (lngJourID, intLineNum, intGLNumber, decDebits, decCredits, decAmount, strComment) VALUES (1, 1, '1100', 115, 0, 115, 'Invoice'), (2, 1, '1100', 0, 100, -100, 'Receipt')")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteLYStarted = #1/1/2025#
-            mSysVariables.dteLYEnded = #12/31/2025#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
             Using frm As New frmAccountItemAlloc
                 frm.Show()
                 frm.txtAcct1.Text = "1100"

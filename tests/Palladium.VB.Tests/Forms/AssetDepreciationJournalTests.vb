@@ -27,11 +27,8 @@ Namespace Forms
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1510', 'Accumulated Depreciation', 1, 1, 9, 'ZAR'), ('6300', 'Depreciation', 5, 1, 37, 'ZAR')",
                 "INSERT INTO tblAssetTypes (strCode, strDescription, intDepAccNo, intExpAccNo, blnUpdateGLCode1, blnUpdateGLCode2) VALUES ('VEH', 'Vehicles', '1510', '6300', 0, 1)")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Dim vm As New Global.Palladium.ViewModels.FixedAssets.AssetViewModel()
             vm.SelectedAssetType = New AssetTypeEntity With {.Code = "VEH"}
             vm.SelectedDepreciationHistoryData = New ObjectModel.ObservableCollection(Of DepreciationHistoryEntity) From {

@@ -28,9 +28,7 @@ Namespace Forms
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
             Dim strFile As String = Path.Combine(Path.GetTempPath(), "statement-" & Guid.NewGuid().ToString("N") & ".csv")

@@ -28,9 +28,8 @@ Namespace Forms
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.cn = New SqlConnection(strCompany)
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
-            mSysVariables.dteEarliestAllowed = #3/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #2/28/2027#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Return strCompany
         End Function
 

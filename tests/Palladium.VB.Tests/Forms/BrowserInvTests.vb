@@ -40,9 +40,7 @@ Namespace Forms
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteSessionDate = Date.Today
-            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+            frmMain.LoadSessionDates()
 
             Dim strStock As String = Nothing, strMoves As String = Nothing
             Using main As New frmMain
@@ -81,9 +79,7 @@ Namespace Forms
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteSessionDate = Date.Today
-            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+            frmMain.LoadSessionDates()
 
             Dim strPicked As String = Nothing
             Using main As New frmMain

@@ -38,12 +38,8 @@ Namespace Forms
             mSystemVariables.cn = New SqlConnection(strCompany)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteSessionDate = Date.Today
-            mSysVariables.dteLYStarted = Date.Today.AddYears(-2)
-            mSysVariables.dteEarliestAllowed = Date.Today.AddYears(-1)
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = Date.Today.AddYears(1)
-            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
 
             Dim strListed As String = Nothing, strOpened As String = Nothing
             Using main As New frmMain

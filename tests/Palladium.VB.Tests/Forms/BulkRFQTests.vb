@@ -30,8 +30,7 @@ Namespace Forms
                 "UPDATE tblVendors SET strEmail = 'acme@example.com' WHERE strVendName = 'Acme Supplies'")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
 

@@ -27,13 +27,8 @@ Namespace Forms
         Public Sub BatchOfReceiptsAndPaymentsMovesTheBankAndContraAccountsIsNumberedAndReloads()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteLYStarted = #1/1/2025#
-            mSysVariables.dteLYEnded = #12/31/2025#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Using main As New frmMain, panel As New frmMain_Ledger
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub() OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "Cash Book Batch").Tag)), Function(dlg) False)

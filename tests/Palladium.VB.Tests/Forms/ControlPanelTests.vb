@@ -69,7 +69,7 @@ Namespace Forms
                 "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0), ('MAIN', 'M2', 'Top shelf', 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 6, 0, 6, 1, 1), ('WID-1', 'MAIN', 2, 1, 0, 1, 1, 0)")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
 
             Dim lstSeen As New List(Of String)
             Dim answer As Func(Of Form, Boolean) = Nothing
@@ -109,9 +109,7 @@ Namespace Forms
                 "UPDATE tblCompany SET dteYearStarts = '2026-01-01', dteYearEnds = '2026-12-31', dtePeriodClose = '2026-01-01'")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
             Dim dteSaved() As Date = {mSysVariables.dteLYStarted, mSysVariables.dteLYEnded, mSysVariables.dteCurrentYearBegan, mSysVariables.dteCurrentYearEnds, mSysVariables.dteEarliestAllowed, mSysVariables.dteMaximumAllowed}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteSessionDate = #12/31/2026#
 
             Dim lstSeen As New List(Of String)
@@ -154,9 +152,7 @@ Namespace Forms
                 "INSERT INTO tblUtilityPervFinancialCategories (FinCode, FinDesc) VALUES (1, 'Current Assets')",
                 "INSERT INTO tblUtilityPervLedgerMaster (FinancialCategory, AccNumber, AccDesc, NumberSubAccs) VALUES (1, '1050000', 'Petty cash', 0)")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .CoFileHandling = True, .IsAdmin = True}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
 
             Dim lstSeen As New List(Of String)
             Dim answer As Func(Of Form, Boolean) = Nothing
@@ -206,7 +202,7 @@ Namespace Forms
             ' Purchase approvals in use; the sample company's Administrator may approve purchase orders.
             AccountsTests.CreateSampleCompany(server, "UPDATE tblCoOpts SET blnPOApprovalsEnable = 1, decPODefaultDocLimit = 5000")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
             RunItem("POApprovalsSetup", Function(dlg) False)
             Dim strGroups As String = Nothing
             Using frm As frmPOAppSetup = Application.OpenForms.OfType(Of frmPOAppSetup)().Single()
@@ -401,13 +397,8 @@ Namespace Forms
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "UPDATE tblCustomers SET strTerm = '30 Days'")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
-            Dim dteSaved As Date = mSysVariables.dteCurrentYearBegan
-            mSysVariables.dteCurrentYearBegan = #1/1/2026# ' the session's year, from which the customer's purchases this year count
-            Try
-                ImportOpeningSheet(Function(frm) frm.optCustAged, {"Blue Bay Traders", "OB-1001", #12/15/2025#, "Invoice", 1150D, 0D}) ' customer, invoice, date, type, amount, foreign amount
-            Finally
-                mSysVariables.dteCurrentYearBegan = dteSaved
-            End Try
+            frmMain.LoadSessionDates() ' the session's year, from which the customer's purchases this year count
+            ImportOpeningSheet(Function(frm) frm.optCustAged, {"Blue Bay Traders", "OB-1001", #12/15/2025#, "Invoice", 1150D, 0D}) ' customer, invoice, date, type, amount, foreign amount
 
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT d.strInvDocID + ' ' + CAST(CAST(d.decTotal AS int) AS varchar) + ' ' + CAST(d.bitHistoryTrans AS varchar) + ' ' + CAST(CAST(c.decBalDue AS int) AS varchar) FROM tblInvoiceDoc d JOIN tblCustomers c ON c.strCustName = d.strCustName", cn)
                 cn.Open()

@@ -29,13 +29,8 @@ Namespace Forms
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency) VALUES ('1050', 'Cash on Hand', 1, 1, 1, 'ZAR')",
                 "INSERT INTO tblDepositSlipsD (decDemon, txtDenomName) VALUES (100, 'R100 Notes'), (50, 'R50 Notes')")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteLYStarted = #1/1/2025#
-            mSysVariables.dteLYEnded = #12/31/2025#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Dim lstErrors As New List(Of String)
             Using main As New frmMain, panel As New frmMain_Ledger
                 mSystemVariables.MainForm = main

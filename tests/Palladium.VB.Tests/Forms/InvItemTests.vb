@@ -38,8 +38,7 @@ Namespace Forms
             mSystemVariables.cn = New SqlConnection(strCompany)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvCategories = True, .IsAdmin = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
 
             Dim lstErrors As New List(Of String)
             Dim blnFiled(1) As Boolean

@@ -31,8 +31,7 @@ Namespace Forms
                 "INSERT INTO tblProductionScheduleDT (strPartNumber, strLocName, decReqQty, strProdNumber) VALUES ('LEG', 'MAIN', 12, 'PS-000000007')")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSysVariables.dteSessionDate = #6/15/2026#
 
@@ -98,10 +97,8 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
-            mSysVariables.dteEarliestAllowed = Date.Today.AddYears(-1)
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = Date.Today.AddYears(1)
-            mSysVariables.dteSessionDate = Date.Today
 
             Dim strJob As String = Nothing, strListed As String = Nothing, strAdded As String = Nothing
             Dim lstClicked As New List(Of String)
@@ -171,7 +168,7 @@ Namespace Forms
                     "('PS1', 'WO1', 'TABLE', 3, 'MAIN', '2026-06-10', '2026-06-20', 0, 0, 0, NULL, 0, '2026-06-01', 'Administrator'), ('PS2', 'WO1', 'TABLE', 2, 'MAIN', '2026-06-10', '2026-06-20', 0, 1, 2, '2026-06-12', 0, '2026-06-01', 'Administrator')")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteSessionDate = #6/15/2026#
 
             Dim strOpen As String = Nothing

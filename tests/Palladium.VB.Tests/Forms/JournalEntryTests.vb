@@ -28,11 +28,8 @@ Namespace Forms
         Public Sub BalancedEntryIsPostedAndAnUnbalancedOneRefused()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Dim lstErrors As New List(Of String)
             Dim playErrors As Func(Of Form, Boolean) =
                 Function(dlg)
@@ -78,11 +75,8 @@ Namespace Forms
         Public Sub VendorLineStandsAsTheVendorsOpenItemOnThePayablesAccount()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Dim blnRecorded As Boolean
             Using main As New frmMain, panel As New frmMain_Ledger
                 mSystemVariables.MainForm = main
@@ -121,11 +115,8 @@ Namespace Forms
                 "UPDATE tblVendors SET decBalDue = 230 WHERE strVendName = 'Acme Supplies'")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             Using main As New frmMain, panel As New frmMain_Ledger
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()

@@ -34,7 +34,7 @@ Namespace Forms
                 "INSERT INTO tblManBOMCompInv (lngManBOMID, strWCCode, intLineNo, strPartNumber, strLocation, decQty, strDesc) VALUES (1, 'WC1', 1, 'LEG', 'MAIN', 4, 'Table leg')")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             ' No login ran here, so no user session was started (a start test's session is not this company's).
@@ -121,10 +121,7 @@ Namespace Forms
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty

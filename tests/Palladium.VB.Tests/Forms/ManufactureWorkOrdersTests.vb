@@ -26,8 +26,7 @@ Namespace Forms
                 "INSERT INTO tblManJobByProd (strJBDocID, strPartNumber, strDesc, strLocation, decManQty, decQty) VALUES ('JB1', 'TABLE', 'Table', 'MAIN', 3, 1), ('JB2', 'TABLE', 'Table', 'MAIN', 1, 1), ('JB2', 'CHAIR', 'Chair', 'MAIN', 4, 1)")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
+            frmMain.LoadSessionDates()
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
             Dim strAll As String = Nothing, strWC2 As String = Nothing

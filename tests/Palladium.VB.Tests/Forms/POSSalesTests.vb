@@ -61,8 +61,7 @@ Namespace Forms
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .Name = "Administrator", .IsAdmin = True, .POSDrawers = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteSessionDate = #6/15/2026#
             Return strCompany
         End Function

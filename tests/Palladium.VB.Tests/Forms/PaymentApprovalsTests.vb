@@ -34,10 +34,8 @@ Namespace Forms
                 "INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, decAmount, intTransType, bitReversed, decAmountF, bitIsForeign, decAmtOwingAtTime) VALUES ('2026-06-01', 1, 230, 1, 0, 0, 0, 230)")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
 
             Using main As New frmMain
                 mSystemVariables.MainForm = main

@@ -52,13 +52,8 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .APReceiving = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteLYStarted = #1/1/2025#
-            mSysVariables.dteLYEnded = #12/31/2025#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
         End Sub
 
         ''' <summary>The vendor button's picker, its first vendor (the sample's Acme Supplies) taken once the list has settled.</summary>

@@ -66,8 +66,7 @@ Namespace Forms
             ' The sample company's own vendor, as InstallCompany makes it.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             ' The company's years, currency format and user, as the program sets them on opening it.
-            mSysVariables.dteLYStarted = #1/1/2025#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            frmMain.LoadSessionDates()
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             Dim strPrices As String = Nothing
@@ -140,9 +139,7 @@ Namespace Forms
                 dir = dir.Parent
             Loop
             Dim strService As String = Directory.GetFiles(Path.Combine(dir.FullName, "stubs", "EComService", "bin"), "EComService.dll", SearchOption.AllDirectories).First()
-            mSysVariables.dteSessionDate = #6/15/2026#
-            mSysVariables.dteLYStarted = #1/1/2025#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
+            frmMain.LoadSessionDates()
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .APECOMSettings = True}
             Dim strResult As String = Nothing

@@ -39,11 +39,8 @@ Namespace Forms
             mSystemVariables.cn = New SqlConnection(strCompany)
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteSessionDate = Date.Today
-            mSysVariables.dteEarliestAllowed = Date.Today.AddYears(-1)
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = Date.Today.AddYears(1)
-            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
 
             Dim strNumber As String = Nothing, decToShip As Decimal
             Using main As New frmMain

@@ -27,11 +27,8 @@ Namespace Forms
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteCurrentYearBegan = #1/1/2026#
-            mSysVariables.dteCurrentYearEnds = #12/31/2026#
-            mSysVariables.dteEarliestAllowed = #1/1/2026#
+            frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
-            mSysVariables.dteSessionDate = #6/15/2026#
             ' No login ran here, so no user session was started (a start test's session is not this company's).
             Global.Palladium.Common.Shared.SystemVariables.UserSessionID = Guid.Empty
 
