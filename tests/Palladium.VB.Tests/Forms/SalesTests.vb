@@ -49,6 +49,7 @@ Namespace Forms
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
             Return strCompany
         End Function
 

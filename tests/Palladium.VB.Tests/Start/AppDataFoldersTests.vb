@@ -36,6 +36,9 @@ Namespace Start
                 Using main As frmMain = StartSession.Start(server, AccountsTests.CreateSampleCompany(server))
                     DialogPlay.Play(Sub() StartSession.DoubleClick(StartSession.OpenPanel(main, "frmMain_AP"), "Browser"), pickerSeen)
                     DialogPlay.Play(Sub() StartSession.DoubleClick(StartSession.OpenPanel(main, "frmMain_AR"), "Browser"), pickerSeen)
+                    For Each frmBrowser As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) TypeOf f Is frmBrowserAP OrElse TypeOf f Is frmBrowserAR).ToArray()
+                        frmBrowser.Dispose()
+                    Next
                 End Using
                 Assert.Equal({"frmVendorPickerNew", "frmCustomerPickerNew"}, lstPickers)
                 Assert.True(File.Exists(Path.Combine(strAppData, "Palladium", "EntVendorPickerSet.xml")))

@@ -16,10 +16,15 @@ Namespace Start
         Private Const strServersKey As String = "Software\Palladium\Servers"
         Private Const strOptionsKey As String = "Software\Palladium\Palladium"
 
+        ''' <summary>The program's shared session state, which the start sets.</summary>
+        Private Shared ReadOnly typSession() As Type = {GetType(mSystemVariables), GetType(mSysVariables),
+            GetType(Global.Palladium.Common.Shared.SystemVariables), GetType(Global.Palladium.ViewModels.HelperClasses.CommonProperties)}
+
         ''' <summary>
         ''' Starts the program on the company (a connection string the fixture made): demonstration
         ''' mode at the registration dialog, Administrator with the password admin at the login, and
-        ''' the landing page's error dialogs closed. Returns frmMain with the session the start set.
+        ''' the landing page's error dialogs closed. Returns frmMain with the session the start set;
+        ''' disposing it puts back the session state held before (the tests after it set their own).
         ''' The registry keys written for the start are removed afterwards.
         ''' </summary>
         Friend Shared Function Start(ByVal server As SqlServerFixture, ByVal strCompany As String) As frmMain
@@ -40,7 +45,10 @@ Namespace Start
                 For Each frmLeft As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                     frmLeft.Dispose()
                 Next
+                Dim lstHeld = typSession.SelectMany(Function(t) t.GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)).
+                    Where(Function(f) Not f.IsInitOnly AndAlso Not f.IsLiteral).Select(Function(f) Tuple.Create(f, f.GetValue(Nothing))).ToList()
                 Dim main As New frmMain
+                AddHandler main.Disposed, Sub() lstHeld.ForEach(Sub(held) held.Item1.SetValue(Nothing, held.Item2))
                 DialogPlay.Play(Sub() main.Show(),
                     Function(dlg)
                         If TypeOf dlg Is frmSplashNotReg Then
