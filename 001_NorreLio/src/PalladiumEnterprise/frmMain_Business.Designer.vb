@@ -23,8 +23,7 @@ Partial Class frmMain_Business
         Me.components = New System.ComponentModel.Container()
         Dim ListViewGroup1 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Processing", System.Windows.Forms.HorizontalAlignment.Left)
         Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Projects", 0)
-        Dim ListViewItem2 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Back Orders", 0)
-        Dim ListViewItem3 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("File Browser", 0)
+        Dim ListViewItem3 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("File Cabinet", 0)
         Dim ListViewItem4 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Business Intelligence", 0)
         Dim ListViewGroup2 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Projects", System.Windows.Forms.HorizontalAlignment.Left)
         Dim ListViewItem5 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Financial Information", 0)
@@ -86,13 +85,11 @@ Partial Class frmMain_Business
         Me.lvwMenu.Groups.AddRange(New System.Windows.Forms.ListViewGroup() {ListViewGroup1})
         ListViewItem1.Group = ListViewGroup1
         ListViewItem1.Tag = "frmProjects"
-        ListViewItem2.Group = ListViewGroup1
-        ListViewItem2.Tag = "frmBackOrders"
         ListViewItem3.Group = ListViewGroup1
-        ListViewItem3.Tag = "frmFileBrowser"
+        ListViewItem3.Tag = "frmFileCabinet"
         ListViewItem4.Group = ListViewGroup1
         ListViewItem4.Tag = "frmBusinessIntelligence"
-        Me.lvwMenu.Items.AddRange(New System.Windows.Forms.ListViewItem() {ListViewItem1, ListViewItem2, ListViewItem3, ListViewItem4})
+        Me.lvwMenu.Items.AddRange(New System.Windows.Forms.ListViewItem() {ListViewItem1, ListViewItem3, ListViewItem4})
         Me.lvwMenu.MultiSelect = False
         Me.lvwMenu.Name = "lvwMenu"
         Me.lvwMenu.Size = New System.Drawing.Size(794, 496)
