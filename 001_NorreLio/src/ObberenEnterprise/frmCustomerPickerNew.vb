@@ -215,8 +215,8 @@ Public Class frmCustomerPickerNew
     ''' Writes
     ''' &lt;tblCustSet&gt;&lt;types&gt;&lt;Value&gt;1&lt;/Value&gt;&lt;/types&gt;&lt;IsInActive&gt;&lt;Value&gt;0&lt;/Value&gt;&lt;/IsInActive&gt;&lt;/tblCustSet&gt;,
     ''' which is the All filter with inactive customers hidden. Any existing file is overwritten.
-    ''' The Obberen folder under ApplicationData must already exist, because nothing here creates
-    ''' it.
+    ''' The Obberen folder under ApplicationData is made by the start (frmMain_Load), not
+    ''' here.
     ''' </summary>
     Private Function CreateXml()
         Dim writer As New XmlTextWriter(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Obberen\\EntCustomerPickerSet.xml", System.Text.Encoding.UTF8)
