@@ -22,13 +22,12 @@ Namespace Forms
         <Fact>
         Public Sub APickedItemShowsItsStockByLocationAndItsMovements()
             Dim strCompany As String = server.CreateSampleCompany()
-            ' The widget's card as the item card saves it, and 5 widgets at MAIN worth 50.00, taken in by a stock adjustment as its posting leaves it.
+            ' The widget's card as the item card saves it, and 5 widgets worth 50.00 (one of them allocated) taken in at MAIN, beside the sample's 10, by a stock adjustment as its posting leaves it.
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 For Each strSql As String In {
-                    "UPDATE tblInv SET strAcctSet = '', strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
-                    "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
-                    "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decMinimumLevel, decMaxLevel) VALUES ('WIDGET', 'MAIN', 5, 1, 4, 0, 50, 0, 0)",
+                    "UPDATE tblInv SET strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
+                    "UPDATE tblInvExt SET decOnHand = decOnHand + 5, decAlloc = 1, decAvail = decAvail + 4, decValue = decValue + 50 WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'",
                     "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (1, '" & Date.Today.ToString("yyyy-MM-dd") & "', 1, 'IAJ-000000001', 'Stock in', 1, 'Administrator')",
                     "INSERT INTO tblInvTrackingDT (lngInvTrackID, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, intLineNo) VALUES (1, 'WIDGET', 'MAIN', 5, 50, 5, 0, 50, 0, 1)"}
                     Call New SqlCommand(strSql, cn).ExecuteNonQuery()
@@ -63,7 +62,7 @@ Namespace Forms
                                 Function(dlg) False)
                 mSystemVariables.MainForm = Nothing
             End Using
-            Assert.Equal("MAIN 5.00 4.00 50.00", strStock)
+            Assert.Equal("MAIN 15.00 14.00 150.00", strStock)
             Assert.Equal("IAJ-000000001 Adjustment 5.00 50.00", strMoves)
         End Sub
 
@@ -72,7 +71,7 @@ Namespace Forms
             Dim strCompany As String = server.CreateSampleCompany()
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
-                Call New SqlCommand("UPDATE tblInv SET strAcctSet = '', strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'", cn).ExecuteNonQuery() ' as the item card saves it
+                Call New SqlCommand("UPDATE tblInv SET strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'", cn).ExecuteNonQuery() ' as the item card saves it
             End Using
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()

@@ -22,7 +22,6 @@ Namespace Forms
         Public Sub BuyoutCostTypedIsMarkedUpAndHandedBackToTheInvoiceLine()
             ' A bought-out item of the General category kept at the main store; REGULAR's current period marks General buy-outs up by 25 %.
             AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
                 "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('BUYOUT', '1200', 'Buy-outs', 0, 0, 1, '4000', '5000', '6000')",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, strAcctSet, intExpAcct, strBuyUnit, strStockUnit, strSellUnit, strSellStockUnit, decBuyToStock, decSellFromStock, decLastPPUnit, bitInactive, dteLastUpdated, strField1, strField2, strField3, strField4, strField5, strField6, strDimProCode, strExtendedDesc, strUnitOfMeasure, decDefSaleQty) " &
                 "VALUES ('BUYOUT', 'Bought out', 11, 'GEN', 'BUYOUT', '5000', 'Each', 'Each', 'Each', 'Each', 1, 1, 0, 0, GETDATE(), '', '', '', '', '', '', '', '', '', 1)",

@@ -66,12 +66,11 @@ Namespace Forms
 
         <Fact>
         Public Sub DataCheckCorrectsTheBinsToTheItemsOnHand()
-            ' 10 on hand at MAIN, its bins holding 6 (the default bin M1) and 1.
+            ' 10 on hand at MAIN, its bins holding 6 (the default bin, the sample's shelf A1) and 1 (M2).
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'Each', 1, 0)",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 10, 0, 10, 0, 25, 0)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0), ('MAIN', 'M2', 'Top shelf', 0)",
+                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M2', 'Top shelf', 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 6, 0, 6, 1, 1), ('WID-1', 'MAIN', 2, 1, 0, 1, 1, 0)")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
             mSysVariables.dteSessionDate = #6/15/2026#
@@ -386,14 +385,11 @@ Namespace Forms
         <Fact>
         Public Sub OpeningBalancesImportsTheInventorySheetIntoTheItemsDefaultBin()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, decBuyToStock, bitInactive, decSumAvail, decSumOnHand, decSumValue, decSumOpenQty, decSumOpenValue) VALUES ('WID-1', 'Widget', 1, 'Each', 1, 0, 0, 0, 0, 0, 0)",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decOpenQty, decOpenValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 0, 0)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 0, 0, 0, 1, 1)")
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .CompanyAdmin = True, .CompanySetup = True, .IsAdmin = True}
-            ImportOpeningSheet(Function(frm) frm.optInvHist, {"WID-1", "MAIN", 10D, 25D, "M1"}) ' item, location, quantity, value, bin
+            ImportOpeningSheet(Function(frm) frm.optInvHist, {"WID-1", "MAIN", 10D, 25D, "A1"}) ' item, location, quantity, value, bin (the sample's shelf)
 
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT CAST(CAST(e.decOnHand AS int) AS varchar) + '/' + CAST(CAST(e.decValue AS int) AS varchar) + '/' + CAST(CAST(e.decOpenQty AS int) AS varchar) + ' ' + CAST(CAST(i.decSumOnHand AS int) AS varchar) + ' ' + CAST(CAST(b.decOnHand AS int) AS varchar) FROM tblInvExt e JOIN tblInv i ON i.strPartNumber = e.strPartNumber JOIN tblInvExtBin b ON b.strPartNumber = e.strPartNumber WHERE e.strPartNumber = 'WID-1'", cn)
                 cn.Open()

@@ -35,12 +35,8 @@ Namespace Forms
             ' The service item the interest is billed with.
             batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, strBuyUnit, strStockUnit, strSellUnit, strSellStockUnit, decBuyToStock, decSellFromStock, decLastPPUnit, bitInactive, dteLastUpdated, strField1, strField2, strField3, strField4, strField5, strField6, strDimProCode, strExtendedDesc, strUnitOfMeasure, decDefSaleQty) " &
                         "VALUES ('INTEREST', 'Interest', 4, 'GEN', '4000', 'Each', 'Each', 'Each', 'Each', 1, 1, 0, 0, GETDATE(), '', '', '', '', '', '', '', '', '', 1)")
-            ' The store the invoice's line is sold from, under a service account set.
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('SERVICE', '1200', 'Services', 0, 1, 0, '4000', '5000', '6000')")
+            ' Kept at the sample's store the invoice's line is sold from, under its service account set.
             batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('INTEREST', 'MAIN', 'SERVICE', 0, 0, 0, 0, 0, 0)")
-            ' The account tender the interest invoice is charged to.
-            batches.Add("INSERT INTO tblTenderTypes (strName, strDescription, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('On Account', 'On Account', 0, 1, 1, 2, '', 0)")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()

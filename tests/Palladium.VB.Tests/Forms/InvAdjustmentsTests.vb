@@ -62,19 +62,16 @@ Namespace Forms
             End Using
         End Sub
 
-        ''' <summary>The sample company with WID-1 (10 at 2.50 in bin M1 of MAIN) and the given rows.</summary>
+        ''' <summary>The sample company with WID-1 (10 at 2.50 in the shelf bin A1 of MAIN) and the given rows.</summary>
         Private Function OpenCompany(ByVal ParamArray extra() As String) As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive) VALUES ('WID-1', 'Widget', 1, 'STOCK', 'Each', 1, 0)")
             batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 10, 0, 10, 0, 25, 0)")
             batches.Add("UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)")
             batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1)")
             batches.AddRange(extra)
             Dim strCompany As String = server.CreateCompany(batches.ToArray())

@@ -28,15 +28,13 @@ Namespace Forms
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'L1', 'Legs', 0), ('MAIN', 'T1', 'Tops', 0), ('MAIN', 'A1', 'Tables', 0)")
+            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'L1', 'Legs', 0), ('MAIN', 'T1', 'Tops', 0), ('MAIN', 'T2', 'Tables', 0)")
             ' Each item's stock sits in a bin of its own, which its line takes without the bin
             ' picker. The assembled line's bin is the one whose available quantity equals the line's (1).
-            For Each item As String() In {New String() {"LEG", "10", "25", "1"}, New String() {"TOP", "5", "50", "2"}, New String() {"TABLE", "1", "20", "3"}}
+            For Each item As String() In {New String() {"LEG", "10", "25", "L1"}, New String() {"TOP", "5", "50", "T1"}, New String() {"TABLE", "1", "20", "T2"}}
                 batches.Add(String.Format("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('{0}', '{0}', 1, 'STOCK', 'Each', 1, 0, {1}, {1}, {2})", item))
                 batches.Add(String.Format("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('{0}', 'MAIN', 'STOCK', {1}, 0, {1}, 0, {2}, 0, 1)", item))
-                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('{0}', 'MAIN', {3}, {1}, 0, {1}, 1, 1)", item))
+                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT '{0}', 'MAIN', lngId, {1}, 0, {1}, 1, 1 FROM tblInvLocBin WHERE strBinCode = '{3}'", item))
             Next
             batches.AddRange(strExtraSql)
             Dim strCompany As String = server.CreateCompany(batches.ToArray())

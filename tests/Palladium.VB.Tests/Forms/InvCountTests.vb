@@ -25,15 +25,12 @@ Namespace Forms
         <Fact>
         Public Sub CountedQuantityPostsTheVarianceAtAverageCost()
             ReceivablesPayablesReportsTests.CreateSample(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
                 "INSERT INTO tblInvCat (strCategory, strDesc, bitInactive) VALUES ('HW', 'Hardware', 0)",
                 "INSERT INTO tblInv (strPartNumber, strDesc, strCategory, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, bitOtherCmp) VALUES ('WID-1', 'Widget', 'HW', 1, 'STOCK', 'Each', 1, 0, 0)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, strBinLoc, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 'M1', 10, 0, 10, 0, 25, 0)",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, strBinLoc, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WID-1', 'MAIN', 'STOCK', 'A1', 10, 0, 10, 0, 25, 0)",
                 "UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 25 WHERE strPartNumber = 'WID-1'",
                 "UPDATE tblInv SET intExpAcct = '', intReorderQty = 0, strBuyUnit = 'Each', dteDateLastSale = '2026-01-01', dteLastPurchase = '2026-01-01', dteLastUpdated = '2026-01-01', intBOMQty = 0, strAddInfo = '', intSumNumTransYTD = 0, intSumNumTransLY = 0, " &
                 "strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strBarCode = '', strSellUnit = 'Each', strSellStockUnit = '', strItemSegment1 = '', strItemSegment2 = '', strItemSegment3 = '', strItemSegment4 = '', strBarCode2 = '', strExtendedDesc = ''",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WID-1', 'MAIN', 1, 10, 0, 10, 1, 1)")
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .DefaultInvLocation = "MAIN", .InvShowItemCost = True, .IsAdmin = True}
@@ -64,6 +61,8 @@ Namespace Forms
                                     OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Stock Count").Tag))
                                 End Using
                                 Using frm As frmInvCountNew = Application.OpenForms.OfType(Of frmInvCountNew)().Single()
+                                    ' The widget's category counted (the sample's own items are in another).
+                                    frm.cboCategory.SelectedItem = "HW"
                                     frm.optActual.Checked = True
                                     Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm.flxAdjustment
                                     Assert.Equal("WID-1", CStr(flx(1, 1)))

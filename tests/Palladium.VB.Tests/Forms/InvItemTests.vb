@@ -28,9 +28,7 @@ Namespace Forms
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
             batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('SHOP', 0, 'Shop', 0)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("UPDATE tblInvCat SET bitDefault = 1 WHERE strCategory = 'GEN'")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany

@@ -28,15 +28,13 @@ Namespace Forms
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'B1', 'Boxes', 0), ('MAIN', 'U1', 'Units', 0)")
             ' The last box (24 kg, 24.00) sits in B1: the original line takes the bin whose available
             ' quantity equals its own (1) without the bin picker; the units' (1 kg) line takes U1.
-            For Each item As String() In {New String() {"BOX", "1", "24", "1", "24"}, New String() {"UNIT", "0", "0", "2", "1"}}
+            For Each item As String() In {New String() {"BOX", "1", "24", "B1", "24"}, New String() {"UNIT", "0", "0", "U1", "1"}}
                 batches.Add(String.Format("INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, decLastPPUnit, decMass, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('{0}', '{0}', 1, 'STOCK', 'Each', 1, {4}, {4}, 0, {1}, {1}, {2})", item))
                 batches.Add(String.Format("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('{0}', 'MAIN', 'STOCK', {1}, 0, {1}, 0, {2}, 0, 1)", item))
-                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('{0}', 'MAIN', {3}, {1}, 0, {1}, 1, 1)", item))
+                batches.Add(String.Format("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT '{0}', 'MAIN', lngId, {1}, 0, {1}, 1, 1 FROM tblInvLocBin WHERE strBinCode = '{3}'", item))
             Next
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany

@@ -24,7 +24,6 @@ Namespace Forms
         Public Sub AWorksOrderRecordedWithAPickedJobOpensAgainFromTheProductionSchedule()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "UPDATE tblLastIDs SET lngIWONumber = 4, lngPSNumber = 7",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive, strBOMNotes) VALUES ('TABLE', 'Table', 1, 'Each', 0, 'Glue first'), ('LEG', 'Table leg', 1, 'Each', 0, '')",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAvail, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 0, 0, 0, 0, 1), ('LEG', 'MAIN', 20, 100, 20, 0, 1)",
                 "INSERT INTO tblProductionSchedule (strProdNumber, strPartNumber, decReqQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, decManQty, bitCleared, dteSystemDate, strUserName) VALUES ('PS-000000007', 'TABLE', 3, 'MAIN', '2026-06-10', '2026-06-20', 0, 0, 0, 0, '2026-06-01', 'Administrator')",
@@ -91,9 +90,7 @@ Namespace Forms
             ' The job's item is picked in the item picker (BOM items only); the job starts now.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "UPDATE tblLastIDs SET lngPSNumber = 7",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
-                "UPDATE tblInv SET bitUseBOM = 1, strAcctSet = '', strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAvail, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 0, 0, 0, 0, 1)")
+                "UPDATE tblInv SET bitUseBOM = 1, strBarCode = '', strBarCode2 = '', intReorderQty = 0, intBOMQty = 1, strAddInfo = '', dteDateLastSale = '1999-01-01', dteLastPurchase = '1999-01-01' WHERE strPartNumber = 'WIDGET'")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN", .InvShowItemCost = True}
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
@@ -164,7 +161,6 @@ Namespace Forms
         Public Sub CompletingAWorksOrdersLastOpenJobFromTheScheduleClearsTheOrder()
             ' WO1's second job is made; its first job, opened from the schedule's open jobs, is completed.
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive) VALUES ('TABLE', 'Table', 1, 'Each', 0)",
                 "INSERT INTO tblInvWorkOrder (strInvWODocID, dteSystemDate, dteJournalDate, dteStartDate, dteDueDate, strUserName, strReference, strNotes, bitCleared) VALUES ('WO1', '2026-06-01', '2026-06-01', '2026-06-10', '2026-06-20', 'Administrator', '', '', 0)",
                 "INSERT INTO tblProductionSchedule (strProdNumber, strInvWODocID, strPartNumber, decReqQty, strLocName, dteStartDate, dteDueDate, blnDisassemble, blnCompleted, decManQty, dteCompletedDate, bitCleared, dteSystemDate, strUserName) VALUES " &

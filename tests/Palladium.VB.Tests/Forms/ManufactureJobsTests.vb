@@ -25,7 +25,6 @@ Namespace Forms
         Public Sub ProcessJobsItemRecordsAJobUnderTheNextNumberAndAdjustsItInPlace()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "UPDATE tblLastIDs SET lngJBNumber = 7",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strStockUnit, bitInactive, decLastPPUnit, decBuyToStock) VALUES ('TABLE', 'Table', 1, 'Each', 0, 0, 1), ('LEG', 'Table leg', 1, 'Each', 0, 5, 1)",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decValue, decAvail, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 0, 0, 0, 0, 1), ('LEG', 'MAIN', 20, 100, 20, 0, 1)",
                 "INSERT INTO tblManWorkCentre (strWCCode, strDesc, bitInactive) VALUES ('WC1', 'Assembly', 0)",
@@ -100,15 +99,12 @@ Namespace Forms
 
         <Fact>
         Public Sub AClosedJobReversedTakesItsItemOutOfStockAndPutsItsComponentsBack()
-            ' JB1 closed one table (100) made of four legs issued to its work in progress, all in bin M1.
+            ' JB1 closed one table (100) made of four legs issued to its work in progress, all in the sample's shelf bin (A1).
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "UPDATE tblLastIDs SET lngJBNumber = 7",
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitLinkWIP, bitIsLinkedAccount) VALUES ('1350', 'Work in progress', 1, 1, 5, 'ZAR', 1, 1)",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strAcctSet, strStockUnit, decBuyToStock, bitInactive, decSumOnHand, decSumAvail, decSumValue) VALUES ('TABLE', 'Table', 1, 'STOCK', 'Each', 1, 0, 1, 1, 100), ('LEG', 'Table leg', 1, 'STOCK', 'Each', 1, 0, 0, 0, 0)",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('TABLE', 'MAIN', 'STOCK', 1, 0, 1, 0, 100, 0, 1), ('LEG', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0, 1)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitInactive) VALUES ('MAIN', 'M1', 'Main bin', 0)",
                 "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('TABLE', 'MAIN', 1, 1, 0, 1, 1, 1), ('LEG', 'MAIN', 1, 0, 0, 0, 1, 1)",
                 "INSERT INTO tblManWorkCentre (strWCCode, strDesc, bitInactive) VALUES ('WC1', 'Assembly', 0)",
                 "INSERT INTO tblManJob (strJBDocID, intType, strReference, dteJournalDate, dteRequired, strWCCode) VALUES ('JB1', 1, 'Order 7', '2026-06-10', '2026-06-20', 'WC1')",
@@ -158,7 +154,7 @@ Namespace Forms
 
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
-                Using cmd As New SqlCommand("SELECT E.strPartNumber, E.decOnHand, E.decValue, B.decOnHand FROM tblInvExt E INNER JOIN tblInvExtBin B ON E.strPartNumber = B.strPartNumber ORDER BY E.strPartNumber", cn), dr As SqlDataReader = cmd.ExecuteReader()
+                Using cmd As New SqlCommand("SELECT E.strPartNumber, E.decOnHand, E.decValue, B.decOnHand FROM tblInvExt E INNER JOIN tblInvExtBin B ON E.strPartNumber = B.strPartNumber WHERE E.strPartNumber IN ('LEG', 'TABLE') ORDER BY E.strPartNumber", cn), dr As SqlDataReader = cmd.ExecuteReader()
                     Assert.True(dr.Read())
                     Assert.Equal("LEG|4|100|4", String.Format("{0}|{1:0.##}|{2:0.##}|{3:0.##}", dr(0), dr(1), dr(2), dr(3)))
                     Assert.True(dr.Read())

@@ -36,11 +36,11 @@ Namespace Forms
 
         <Fact>
         Public Sub RequisitionRecordedForTheApproverIsApprovedIntoAnOrder()
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, PurchasesTests.StockSetup.Concat({
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
                 "UPDATE tblCoOpts SET blnPOApprovalsEnable = 1, blnPOApprovalsDocLimitEnable = 1, decPODefaultDocLimit = 5000",
                 "INSERT INTO tblPQApprovalsGroup (bitInactive, intApproverType, strGroupName, intNotificationOrder, docLimitIncFrom, docLimitIncTo) VALUES (0, 0, 'Buyers', 1, 0, 5000)",
                 "INSERT INTO tblApprovalsDocLimit (intApproverGroupId, strUserName, intApproverType, DocLimitIncl, priorityLevel) VALUES (1, 'Administrator', 0, '5000', '1')",
-                "INSERT INTO tblApprovalsNotifications (NotificationSMS, NotificationEMAIL, intApproverType, intNotificationType) VALUES ('', '', 0, 1), ('', '', 0, 2)"}).ToArray())
+                "INSERT INTO tblApprovalsNotifications (NotificationSMS, NotificationEMAIL, intApproverType, intNotificationType) VALUES ('', '', 0, 1), ('', '', 0, 2)"})
             PurchasesTests.SignIn()
             mSystemVariables.PL_oCurrentUser.UserName = "Clerk"
             mSystemVariables.PL_oCurrentUser.APPurchaseRequisitions = True

@@ -55,9 +55,7 @@ Namespace Forms
                 "INSERT INTO tblPOSDr (strDrawerName, intDept, intAccReceipt, decPettyCash) VALUES ('TILL1', 0, 1000, 100)",
                 "INSERT INTO tblPOSDrTenderTypes (strDrawerName, strTenderTypeName, bitUsed) VALUES ('TILL1', 'Cash', 1)",
                 "INSERT INTO tblPOSDrs (strDrawerName, intStatus, strAssignedUser, dteSessionDate, uidSessionID, decOpenVal, decCurrentVal) VALUES ('TILL1', 0, 'Administrator', '2026-06-15', NEWID(), 100, 100)",
-                "UPDATE tblPOSOpts SET strCustName = 'Cash Customer', bitAutoPrint = 0",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', 10, 0, 10, 0, 100, 0, 1)"}).ToArray())
+                "UPDATE tblPOSOpts SET strCustName = 'Cash Customer', bitAutoPrint = 0"}).ToArray())
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .Name = "Administrator", .IsAdmin = True, .POSDrawers = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")

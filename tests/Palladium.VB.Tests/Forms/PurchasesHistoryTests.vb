@@ -19,9 +19,9 @@ Namespace Forms
         <Fact>
         Public Sub PurchaseHistoryListsTheItemsInvoicedLinesNewestFirst()
             ' Two supplier invoices from Acme for widgets, the later one with a line discount.
-            AccountsTests.CreateSampleCompany(server, PurchasesTests.StockSetup.Concat({
+            AccountsTests.CreateSampleCompany(server, {
                 "INSERT INTO tblInvoiceDocP (strInvPDocID, dteJournalDate, strVendName, strVendInvNo, strReference) VALUES ('PI-000000001', '2026-05-04', 'Acme Supplies', 'ACME-1', 'R-1'), ('PI-000000002', '2026-06-01', 'Acme Supplies', 'ACME-2', 'R-2')",
-                "INSERT INTO tblInvoiceDocPDT (strInvPDocID, intLineNo, strPartNumber, strLocation, decBuyQty, decEaIncTax, decLineDiscAmt, decPriceEaExc, decLineTaxAmt, decLineTotExc, decTotIncTax) VALUES ('PI-000000001', 1, 'WIDGET', 'MAIN', 5, 11.5, 0, 10, 7.5, 50, 57.5), ('PI-000000002', 1, 'WIDGET', 'MAIN', 3, 13.8, 3, 11, 4.95, 33, 37.95)"}).ToArray())
+                "INSERT INTO tblInvoiceDocPDT (strInvPDocID, intLineNo, strPartNumber, strLocation, decBuyQty, decEaIncTax, decLineDiscAmt, decPriceEaExc, decLineTaxAmt, decLineTotExc, decTotIncTax) VALUES ('PI-000000001', 1, 'WIDGET', 'MAIN', 5, 11.5, 0, 10, 7.5, 50, 57.5), ('PI-000000002', 1, 'WIDGET', 'MAIN', 3, 13.8, 3, 11, 4.95, 33, 37.95)"})
             PurchasesTests.SignIn()
             mSystemVariables.PL_oCurrentUser.InvBrowser = True
 

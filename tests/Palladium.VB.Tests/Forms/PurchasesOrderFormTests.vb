@@ -19,9 +19,9 @@ Namespace Forms
         <Fact>
         Public Sub OrderFormCopiesTheShortfallToTheMaximumLevelOntoTheOrder()
             ' Widgets: 2 available and 1 on order against a maximum of 12; Acme's local price 9.
-            AccountsTests.CreateSampleCompany(server, PurchasesTests.StockSetup.Concat({
+            AccountsTests.CreateSampleCompany(server, {
                 "UPDATE tblInvExt SET decAvail = 2, decOnOrder = 1, decMaxLevel = 12 WHERE strPartNumber = 'WIDGET'",
-                "UPDATE tblInvVend SET decLocalPrice = 9 WHERE strPartNumber = 'WIDGET'"}).ToArray())
+                "UPDATE tblInvVend SET decLocalPrice = 9 WHERE strPartNumber = 'WIDGET'"})
             PurchasesTests.SignIn()
             mSystemVariables.PL_oCurrentUser.APPriceChangeAllowed = True ' else the copied price asks for authorisation
 
@@ -42,7 +42,7 @@ Namespace Forms
                             Return True
                         End Function)
                     ' 12 - (2 + 1) = 9 suggested, at the vendor's local price rather than the last paid 10.
-                    Assert.Equal({"WIDGET|9|9.00"}, strListed)
+                    Assert.Equal({"GADGET|0|25.00", "WIDGET|9|9.00"}, strListed)
                     Assert.Equal("WIDGET|MAIN|9|9.00", CStr(po.flxPurchases(1, 1)) & "|" & CStr(po.flxPurchases(1, 3)) & "|" & CDec(po.flxPurchases(1, 4)).ToString("0") & "|" & CDec(po.flxPurchases(1, 10)).ToString("0.00"))
                 End Using
                 mSystemVariables.MainForm = Nothing

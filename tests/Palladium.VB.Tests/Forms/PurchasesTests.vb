@@ -36,16 +36,6 @@ Namespace Forms
             End Using
         End Function
 
-        ' The store the widgets are kept in, its receiving bin, under a stock account set; a tender on account.
-        Friend Shared ReadOnly StockSetup As String() = {
-            "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)",
-            "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)",
-            "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 0, 0, 0, 1, 1)",
-            "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-            "UPDATE tblInv SET strAcctSet = 'STOCK', strField1 = '', strField2 = '', strField3 = '', strField4 = '', strField5 = '', strField6 = '', strExtendedDesc = '', decMass = 0, decVolumetricWeight = 0, strUnitOfMeasure = '', strDimProCode = '', decCostOnPO = 0, bitUseLPPOnPO = 0 WHERE strPartNumber = 'WIDGET'",
-            "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, intDisplayOrder) VALUES ('Account', 'On account', '2000', 0, 1, 2)",
-            "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 0, 0, 0, 0, 0, 0)"}
-
         ''' <summary>The administrator signed in to the company in June 2026, its year open.</summary>
         Friend Shared Sub SignIn()
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
@@ -81,7 +71,7 @@ Namespace Forms
 
         ''' <summary>An order for five widgets recorded, then converted to its posted supplier invoice; the company.</summary>
         Private Function InvoiceAnOrder() As String
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup)
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             SignIn()
 
             Dim strOrder As String, strInvoice As String
@@ -142,8 +132,8 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
 
-            ' Stock in, the order cleared, the vendor owing the total with tax, the journal balanced.
-            Assert.Equal("5.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            ' Stock in (to the sample's ten), the order cleared, the vendor owing the total with tax, the journal balanced.
+            Assert.Equal("15.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("True", Scalar(strCompany, "SELECT bitCleared FROM tblOrderDocP WHERE strOrdPDocID = 'PO-000000001'"))
             Dim strTotal As String = Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDocP WHERE strInvPDocID = 'PI-000000001'")
             Assert.Equal(strTotal, Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
@@ -154,7 +144,7 @@ Namespace Forms
         <Fact>
         Public Sub PreviousAndNextButtonsMoveBetweenTheVendorsOrders()
             ' Two open orders for Acme Supplies; the second shown, then the toolbar's Previous and Next.
-            AccountsTests.CreateSampleCompany(server, StockSetup.Concat({1, 2}.Select(Function(n) String.Format("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-00000000{0}', 1, 'Acme Supplies', '2026-06-1{0}', 'R-{0}', 69, 0, 0, 'ZAR', 1, 60, 9)", n))).ToArray())
+            AccountsTests.CreateSampleCompany(server, {1, 2}.Select(Function(n) String.Format("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-00000000{0}', 1, 'Acme Supplies', '2026-06-1{0}', 'R-{0}', 69, 0, 0, 'ZAR', 1, 60, 9)", n)).ToArray())
             SignIn()
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -175,10 +165,10 @@ Namespace Forms
         ''' <summary>An order received on its GRV and invoiced from the AP panel; the company.</summary>
         Private Function InvoiceAGRV() As String
             ' An open order for five widgets at 12.00; the goods received (GRV) account linked.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup.Concat({
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
                 "INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)",
                 "INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-000000001', 1, 'Acme Supplies', '2026-06-10', 'R-1', 69, 0, 0, 'ZAR', 1, 60, 9)",
-                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')"}).ToArray())
+                "INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')"})
             SignIn()
 
             Dim strInvoice As String
@@ -220,8 +210,8 @@ Namespace Forms
         <Fact>
         Public Sub OrderReceivedOnAGRVIsInvoicedFromThePanelAgainstTheGRVAccount()
             Dim strCompany As String = InvoiceAGRV()
-            ' Stock came in once, on the GRV; the GRV is cleared and its account back to nil; the vendor owes the total.
-            Assert.Equal("5.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            ' Stock came in once (to the sample's ten), on the GRV; the GRV is cleared and its account back to nil; the vendor owes the total.
+            Assert.Equal("15.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("1|0.0000", Scalar(strCompany, "SELECT CAST(CAST(G.bitCleared AS bit) AS varchar) + '|' + CAST(D.decBuyGRVQtyRemain AS varchar) FROM tblOrderDocPG G INNER JOIN tblOrderDocPGDT D ON D.strOrdPGDocID = G.strOrdPGDocID"))
             Assert.Equal("0.00", Scalar(strCompany, "SELECT CAST(SUM(decDebits - decCredits) AS decimal(19,2)) FROM tblJournalEnt WHERE intGLNumber = '2150'"))
             Assert.Equal(Scalar(strCompany, "SELECT decTotal FROM tblInvoiceDocP"), Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
@@ -230,7 +220,6 @@ Namespace Forms
         <Fact>
         Public Sub InvoiceFromAnOrderIsReturnedOutOfStockOffTheVendorsBalance()
             Dim strCompany As String = InvoiceAnOrder()
-            Scalar(strCompany, "UPDATE tblInvLoc SET bitVendReturn = 1")
             SignIn()
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -254,15 +243,14 @@ Namespace Forms
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
-            ' The widgets went out of the bin they came into and the vendor owes nothing.
-            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            ' The widgets went out of the bin they came into (the sample's ten left) and the vendor owes nothing.
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("0.0000", Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
         End Sub
 
         <Fact>
         Public Sub PostedInvoiceIsReturnedOutOfStockOffTheVendorsBalance()
             Dim strCompany As String = InvoiceAGRV()
-            Scalar(strCompany, "UPDATE tblInvLoc SET bitVendReturn = 1")
             SignIn()
             ' The posted invoice reopened by its number, then Return and Record.
             Using main As New frmMain
@@ -280,15 +268,15 @@ Namespace Forms
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
-            ' The widgets went out, the vendor owes nothing, the return's journal balances with the payables account debited.
-            Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            ' The widgets went out (the sample's ten left), the vendor owes nothing, the return's journal balances with the payables account debited.
+            Assert.Equal("10.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("0.0000", Scalar(strCompany, "SELECT decBalDue FROM tblVendors WHERE strVendName = 'Acme Supplies'"))
             Assert.Equal("69.0000|69.0000", Scalar(strCompany, "SELECT CAST(SUM(E.decDebits) AS varchar) + '|' + CAST(SUM(E.decCredits) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'DN-000000001'"))
         End Sub
 
         <Fact>
         Public Sub InvoiceTypedByHandFromThePanelRecordsIntoTheReceivingBin()
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, StockSetup)
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server)
             SignIn()
             Using main As New frmMain
                 mSystemVariables.MainForm = main
@@ -308,7 +296,7 @@ Namespace Forms
                 End Using
                 mSystemVariables.MainForm = Nothing
             End Using
-            Assert.Equal("5.0000|5.0000", Scalar(strCompany, "SELECT CAST(SUM(X.decOnHand) AS varchar) + '|' + (SELECT CAST(SUM(decQty) AS varchar) FROM tblInvoiceDocPDTBin) FROM tblInvExt X WHERE X.strPartNumber = 'WIDGET'"))
+            Assert.Equal("15.0000|5.0000", Scalar(strCompany, "SELECT CAST(SUM(X.decOnHand) AS varchar) + '|' + (SELECT CAST(SUM(decQty) AS varchar) FROM tblInvoiceDocPDTBin) FROM tblInvExt X WHERE X.strPartNumber = 'WIDGET'"))
         End Sub
 
     End Class

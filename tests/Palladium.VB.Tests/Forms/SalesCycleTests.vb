@@ -59,10 +59,7 @@ Namespace Forms
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
                 "INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, intExpAcct, strBuyUnit, strStockUnit, strSellUnit, strSellStockUnit, decBuyToStock, decSellFromStock, decLastPPUnit, bitInactive, dteLastUpdated, strField1, strField2, strField3, strField4, strField5, strField6, strDimProCode, strExtendedDesc, strUnitOfMeasure, decDefSaleQty) " &
                 "VALUES ('SUPPORT', 'Monthly support', 4, 'GEN', '4000', 'Month', 'Month', 'Month', 'Month', 1, 1, 0, 0, GETDATE(), '', '', '', '', '', '', '', '', '', 1)",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('SERVICE', '1200', 'Services', 0, 1, 0, '4000', '5000', '6000')",
                 "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('SUPPORT', 'MAIN', 'SERVICE', 0, 0, 0, 0, 0, 0)",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 0, '', 0)",
                 "UPDATE tblCustomers SET intDelMethod = 0, strTaxCode = 'S' WHERE strCustName = 'Blue Bay Traders'",
                 "INSERT INTO tblCycles (strCycName, strReference) VALUES ('Monthly', 'Support June')",
                 "INSERT INTO tblCyclesC (strCycName, strCustName) VALUES ('Monthly', 'Blue Bay Traders')",

@@ -33,9 +33,7 @@ Namespace Forms
 
         ''' <summary>The sample company with ten widgets in the main store; the session as the quote tests run it.</summary>
         Private Function QuoteCompany(ParamArray strExtraSql() As String) As String
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive, bitDefault) VALUES ('WIDGET', 'MAIN', '', 10, 0, 10, 0, 100, 0, 1)"}.Concat(strExtraSql).ToArray())
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, strExtraSql)
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -190,8 +188,8 @@ Namespace Forms
 
         <Fact>
         Public Sub QuoteConvertedIntoASupplierInvoiceIsRecordedIntoStock()
-            ' The purchases' stock set-up: a receiving bin for the widgets, a stock account set, a tender on account.
-            Dim strCompany As String = QuoteCompany(PurchasesTests.StockSetup.Skip(1).Take(5).Concat({"UPDATE tblInvExt SET strAcctSet = 'STOCK'"}).ToArray())
+            ' The sample's receiving bin for the widgets, their stock account set and the tender on account.
+            Dim strCompany As String = QuoteCompany()
             Dim strInvoice As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main

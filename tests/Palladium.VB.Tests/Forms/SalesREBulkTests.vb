@@ -23,13 +23,6 @@ Namespace Forms
         <Fact>
         Public Sub SavedEntryIsIssuedAgainAsANewInvoice()
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server,
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
-                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-                "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)",
                 "UPDATE tblCustomers SET intDelMethod = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'")
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}

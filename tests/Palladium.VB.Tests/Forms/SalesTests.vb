@@ -32,17 +32,9 @@ Namespace Forms
             End Using
         End Function
 
-        ''' <summary>The sample company with ten widgets in stock and an on-account tender; the session as the invoice tests run it.</summary>
+        ''' <summary>The sample company (ten widgets in its main store, the on-account tender); the session as the invoice tests run it.</summary>
         Friend Shared Function StockedCompany(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String) As String
-            ' Ten widgets (cost 10) in the main store's bin (selling to customers) under a stock account set; a tender on account.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
-                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-                "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)"}.Concat(strExtraSql).ToArray())
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, strExtraSql)
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -81,8 +73,8 @@ Namespace Forms
             Assert.Equal("INVOICE", strDocType)
             ' A new invoice takes the first number (tblLastIDs is empty).
             Assert.Equal("IN-000000001", strDocNumber)
-            ' The company's sales tenders are listed (the sample company's one: Cash).
-            Assert.Equal("Cash", strTender)
+            ' The company's sales tenders are listed (the on-account tender first, then Cash).
+            Assert.Equal("Account,Cash", strTender)
         End Sub
 
         <Fact>

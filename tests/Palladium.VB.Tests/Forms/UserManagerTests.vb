@@ -26,9 +26,6 @@ Namespace Forms
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 Call New CASSBAS(cn, "InstallCompany").RunScript()
-                Using cmd As New SqlCommand("INSERT INTO tblInvLoc (strLocName, strDesc, intType, bitDefault) VALUES ('MAIN', 'Main Warehouse', 0, 1)", cn)
-                    cmd.ExecuteNonQuery()
-                End Using
             End Using
             mSystemVariables.cn = New SqlConnection(strCompany)
             mSysVariables.PL_CurrentConnectionString = strCompany

@@ -105,7 +105,8 @@ Namespace Forms
         <Fact>
         Public Sub VendorCardsSyncBringsTheSuppliersItemsPricesBOMCustomersAndOrders()
             ' The supplier is another company on the server: its widget and a sprocket the buyer lacks
-            ' in its store, each at its price on the current regular price list.
+            ' in its store, each at its price on the current regular price list (beside the sample's
+            ' stock: its gadgets at their regular price).
             Dim strSupplier As String = server.CreateSampleCompany()
             Using cn As New SqlConnection(strSupplier), cmd As New SqlCommand("INSERT INTO tblInv (strPartNumber, strDesc, intType, strCategory, strBuyUnit, strStockUnit, strSellUnit, decBuyToStock, bitInactive) VALUES ('SPROCKET', 'Sprocket', 1, 'GEN', 'Each', 'Each', 'Each', 1, 0);" &
                 "UPDATE tblInv SET strBarCode = '', bitInvSerialType = 0;" &
@@ -118,11 +119,8 @@ Namespace Forms
                 cmd.ExecuteNonQuery()
             End Using
             Dim login As New SqlConnectionStringBuilder(strSupplier)
-            ' The buyer buys from Acme Supplies only, in its one location.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "DELETE FROM tblVendors WHERE strVendName = 'City Power'",
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('Main', 0, 'Main', 1)",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet) VALUES ('WIDGET', 'Main', 'STOCK')",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet) VALUES ('GADGET', 'Main', 'STOCK')")
+            ' The buyer buys from Acme Supplies only, in its one location (the sample's MAIN).
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, "DELETE FROM tblVendors WHERE strVendName = 'City Power'")
             ' The supplier's web service (its stand-in) holds the gadget's bill of material, a customer
             ' linked to the buyer and a shipment to it.
             Dim strData As String = Path.Combine(Path.GetTempPath(), "ecom-" & Guid.NewGuid().ToString("N"))
@@ -215,7 +213,7 @@ Namespace Forms
             End Using
             Directory.Delete(strData, True)
 
-            Assert.Equal("Completed Successfully:  Updated (1)  Added (1)|Completed Successfully|Completed Successfully:  Added (1)|Completed Successfully", strResult)
+            Assert.Equal("Completed Successfully:  Updated (3)  Added (1)|Completed Successfully|Completed Successfully:  Added (1)|Completed Successfully", strResult)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("SELECT v.strPartNumber + '|' + CAST(CAST(v.decPrice AS int) AS varchar) + '|' + CAST(CAST(v.decOnHand AS int) AS varchar) + '|' + i.strDesc FROM tblInvVend v INNER JOIN tblInv i ON i.strPartNumber = v.strPartNumber WHERE v.strVendName = 'Acme Supplies' ORDER BY v.strPartNumber", cn)
                 cn.Open()
                 Dim lstLinks As New List(Of String)
@@ -224,7 +222,7 @@ Namespace Forms
                         lstLinks.Add(CStr(dr(0)))
                     End While
                 End Using
-                Assert.Equal({"GADGET|25|0|Gadget", "SPROCKET|9|0|Sprocket", "WIDGET|22|40|Widget"}, lstLinks)
+                Assert.Equal({"GADGET|45|4|Gadget", "SPROCKET|9|0|Sprocket", "WIDGET|22|40|Widget"}, lstLinks)
                 cmd.CommandText = "SELECT (SELECT strPartItemNumber + '|' + CAST(CAST(intQtyToUse AS int) AS varchar) FROM tblInvBOM WHERE strPartNumber = 'GADGET' AND strLocName = 'Main') + '|' + (SELECT strCustDesc + '|' + strCity FROM tblCustomers WHERE strCustName = 'HARBOUR') + '|' + (SELECT h.strVendName + '|' + d.strPartNumber + '|' + CAST(CAST(e.decOnOrder AS int) AS varchar) FROM tblOrderDocP h INNER JOIN tblOrderDocPDT d ON d.strOrdPDocID = h.strOrdPDocID INNER JOIN tblInvExt e ON e.strPartNumber = d.strPartNumber AND e.strLocName = 'Main' WHERE h.strOrdPDocID = 'SH-1')"
                 Assert.Equal("WIDGET|2|Harbour Hardware|Durban|Acme Supplies|WIDGET|5", CStr(cmd.ExecuteScalar()))
             End Using

@@ -25,7 +25,6 @@ Namespace Forms
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 For Each strSql As String In {
-                    "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)",
                     "UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
                     "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, strUserName, strReference, decTotal, intDept) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-15', '2026-06-20', 'Administrator', 'PO 77', 175, 0)",
                     "INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, bitDelCost, bitDiscountTax) VALUES ('SO-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 5, 'Each', 1, 0, 0), ('SO-000000001', 2, 'GADGET', 'MAIN', 'Gadget', 2, 2, 'Each', 1, 0, 0)",
@@ -86,7 +85,7 @@ Namespace Forms
             Using cn As New SqlConnection(strCompany)
                 cn.Open()
                 For Each strSql As String In {
-                    "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1), ('SHOP', 0, 'Shop', 0)",
+                    "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('SHOP', 0, 'Shop', 0)",
                     "UPDATE tblCustomers SET strCustCategory = 'GENERAL'",
                     "UPDATE tblCoOpts SET bitAPToMDaP = 1",
                     "INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, strUserName, strReference, decTotal, intDept) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-15', '2026-06-20', 'Administrator', 'PO 77', 175, 0)",

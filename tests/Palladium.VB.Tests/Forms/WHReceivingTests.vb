@@ -140,20 +140,15 @@ Namespace Forms
             Return lstShown
         End Function
 
-        ''' <summary>The sample company with 10 widgets in MAIN (a receiving bin R1) and an order PO-000000001 for 5 more at 12.00.</summary>
+        ''' <summary>The sample company (10 widgets in MAIN, in its receiving shelf A1) and an order PO-000000001 for 5 more at 12.00.</summary>
         Private Function MakeCompany() As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive) VALUES ('MAIN', 0, 'Main store', 1, 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, bitLinkGRV, bitIsLinkedAccount) VALUES ('2150', 'Goods Received', 2, 0, 1, 1)")
-            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
-            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 5, 100, 0)")
-            batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'R1', 'Receiving bin', 1, 0)")
-            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)")
+            batches.Add("UPDATE tblInvExt SET decOnOrder = 5 WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'")
             batches.Add("INSERT INTO tblOrderDocP (bitCleared, strOrdPDocID, intDocType, strVendName, dteJournalDate, strReference, decTotal, bitIsForeign, decTotalF, strCurrency, decExchange, decSubTotal, decVAT) VALUES (0, 'PO-000000001', 1, 'Acme Supplies', '2026-06-10', 'R-1', 69, 0, 0, 'ZAR', 1, 60, 9)")
             batches.Add("INSERT INTO tblOrderDocPDT (strOrdPDocID, intLineNo, strPartNumber, strPartDesc, strLocation, decBuyQty, decBuyQtyRemain, decStockQty, decStockQtyRemain, strBuyUnit, intType, decEaIncTax, decPriceEaExc, decLineTotExc, decLineTaxAmt, strTaxCode) VALUES ('PO-000000001', 1, 'WIDGET', 'Widget', 'MAIN', 5, 5, 5, 5, 'Each', 1, 12, 12, 60, 9, 'S')")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())

@@ -75,19 +75,17 @@ Namespace Forms
             End Using
         End Sub
 
-        ''' <summary>The sample company with 10 widgets on their shelf bin in MAIN, a picking bay there, and an order's ticket for 5 of them.</summary>
+        ''' <summary>The sample company (10 widgets in MAIN) with the widgets on a shelf bin of their own, a picking bay there, and an order's ticket for 5 of them.</summary>
         Private Function MakeCompany(ByVal ParamArray extra As String()) As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql"))
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
-            batches.Add("UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'")
-            batches.Add("INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)")
             batches.Add("INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitInactive) VALUES ('MAIN', 'WIDGET', 'Widget shelf', 0, 0), ('MAIN', 'PICK', 'Picking bay', 1, 0)")
-            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1), ('WIDGET', 'MAIN', 2, 0, 0, 0, 1, 0)")
+            ' The sample's widgets kept on a shelf named for the part (which the pick takes without asking).
+            batches.Add("UPDATE tblInvExtBin SET lngBinId = (SELECT lngId FROM tblInvLocBin WHERE strBinCode = 'WIDGET') WHERE strPartNumber = 'WIDGET'")
+            batches.Add("INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) SELECT 'WIDGET', 'MAIN', lngId, 0, 0, 0, 1, 0 FROM tblInvLocBin WHERE strBinCode = 'PICK'")
             batches.Add("UPDATE tblCustomers SET strCustCategory = 'GENERAL', strPricelist = 'REGULAR'")
             batches.Add("INSERT INTO tblOrderDoc (strOrdDocID, intDocType, bitCleared, strCustName, dteJournalDate, dteRequired, strUserName, strReference, decTotal, intDept) VALUES ('SO-000000001', 1, 0, 'Blue Bay Traders', '2026-06-15', '2026-06-20', 'Administrator', 'PO 77', 125, 0)")
             batches.Add("INSERT INTO tblOrderDocDT (strOrdDocID, intLineNo, strPartNumber, strLocation, strPartDesc, decQty, decQtyRemaining, strUnit, intType, bitDelCost, bitDiscountTax) VALUES ('SO-000000001', 1, 'WIDGET', 'MAIN', 'Widget', 5, 5, 'Each', 1, 0, 0)")

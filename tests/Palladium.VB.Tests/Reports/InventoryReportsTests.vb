@@ -20,8 +20,7 @@ Namespace Reports
         <Fact>
         Public Sub LedgerSummaryAgreesWithThePostedMovements()
             ReceivablesPayablesReportsTests.CreateSample(server,
-                "INSERT INTO tblInvLoc (strLocName, strDesc) VALUES ('MAIN', 'Main store')",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decOpenQty, decOpenValue) VALUES ('WIDGET', 'MAIN', 6, 0, 0)",
+                "UPDATE tblInvExt SET decOnHand = 6, decOpenQty = 0, decOpenValue = 0 WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'",
                 "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (1, '2026-06-01', 2, 'PI-000000001', 'Acme Supplies', 1, 'Administrator'), (2, '2026-06-10', 1, 'INV-000000001', 'Blue Bay Traders', 2, 'Administrator')",
                 "INSERT INTO tblInvTrackingDT (lngInvTrackID, intLineNo, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, decRevenue) VALUES " &
                 "(1, 1, 'WIDGET', 'MAIN', 10, 100, 10, 0, 100, 0, 0), (2, 1, 'WIDGET', 'MAIN', -4, -40, 0, 4, 0, 40, 60)")

@@ -1,7 +1,8 @@
 ' The General Ledger panel's reports (frmMain_Ledger's report items: trial balance, income statement,
 ' balance sheet, general ledger, cash book, taxes), each run from its setup in its viewer on the
-' sample company (CreateDB and InstallCompany) with two journals posted through clGLEntry.uCommit:
-' a cash sale (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
+' sample company (CreateDB and InstallCompany; its opening stock, 200 on the inventory account
+' against retained earnings) with two journals posted through clGLEntry.uCommit: a cash sale
+' (bank 1150 = sales 1000 + VAT output 150) and an expense paid from the bank (400).
 ' The report's totals agree with the ledger's. The departmental trial balance and income statement
 ' (frmRptTrialBalDept, frmRptIncomeDept: each opens its setup itself) take a third journal, posted in
 ' department 1000, apart from the rest; the comparative balance sheet (frmRptBalSheetComp) shows each
@@ -102,7 +103,7 @@ Namespace Reports
             CreatePostedSampleCompany()
             Using frm = OpenReport(Of frmRptBalSheet, frmRptBalSheetSetup)("Balance Sheet", Sub(setup) setup.dtpAsAt.Value = #6/30/2026#)
                 Dim table As DataTable = ReportSetupRun.Field(Of arBalSheet)(frm, "aReport").DsBalSheet1.tblBalSheet
-                Assert.Equal({"1000|750.00", "2400|150.00", "3100|600.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
+                Assert.Equal({"1000|750.00", "1200|200.00", "2400|150.00", "3000|200.00", "3100|600.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
             End Using
         End Sub
 
@@ -195,11 +196,11 @@ Namespace Reports
             CreatePostedSampleCompany()
             Using frm = OpenReport(Of frmRptTrialBal, frmRptTrialBalSetup)("Trial Balance", Sub(setup) setup.dtpAsAt.Value = #6/30/2026#)
                 Dim table As DataTable = ReportSetupRun.Field(Of arTrialBal)(frm, "aReport").DsTrialBal1.tblTrialBal
-                Assert.Equal({"1000|750.00|0.00", "2400|0.00|150.00", "4000|0.00|1000.00", "6000|400.00|0.00"},
+                Assert.Equal({"1000|750.00|0.00", "1200|200.00|0.00", "2400|0.00|150.00", "3000|0.00|200.00", "4000|0.00|1000.00", "6000|400.00|0.00"},
                              table.Rows.Cast(Of DataRow)().Where(Function(r) CDec(r("Debits")) <> 0 OrElse CDec(r("Credits")) <> 0).
                                  Select(Function(r) String.Format("{0}|{1:0.00}|{2:0.00}", r("AcctNumber"), r("Debits"), r("Credits"))).ToArray())
-                Assert.Equal(1150D, Sum(table, "Debits"))
-                Assert.Equal(1150D, Sum(table, "Credits"))
+                Assert.Equal(1350D, Sum(table, "Debits"))
+                Assert.Equal(1350D, Sum(table, "Credits"))
             End Using
         End Sub
 
@@ -218,7 +219,7 @@ Namespace Reports
                         setup.lvwDepartment.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "1000").Selected = True
                     End Sub))
                 Dim table As DataTable = ReportSetupRun.Field(Of arTrialBalDept)(frm, "aReport").DsTrialBalDept1.tblTrialBal
-                Assert.Equal({"1000|0.00|200.00|750.00|0.00|550.00|0.00", "2400|0.00|0.00|0.00|150.00|0.00|150.00", "4000|0.00|0.00|0.00|1000.00|0.00|1000.00", "6000|200.00|0.00|400.00|0.00|600.00|0.00"},
+                Assert.Equal({"1000|0.00|200.00|750.00|0.00|550.00|0.00", "1200|0.00|0.00|200.00|0.00|200.00|0.00", "2400|0.00|0.00|0.00|150.00|0.00|150.00", "3000|0.00|0.00|0.00|200.00|0.00|200.00", "4000|0.00|0.00|0.00|1000.00|0.00|1000.00", "6000|200.00|0.00|400.00|0.00|600.00|0.00"},
                              Rows(table, "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "AcctNumber", "Debits", "Credits", "DebitsNoDept", "CreditsNoDept", "DebitsTotal", "CreditsTotal").Where(Function(r) Not r.EndsWith("|0.00|0.00|0.00|0.00|0.00|0.00")).ToArray())
                 Assert.Equal(LedgerBalance("1000"), CDec(table.Select("AcctNumber = '1000'")(0)("DebitsTotal")))
             End Using
@@ -244,7 +245,7 @@ Namespace Reports
                         setup.dtpAsAt2.Value = #6/1/2026#
                     End Sub))
                 Dim table As DataTable = ReportSetupRun.Field(Of arBalSheetComp)(frm, "aReport").DsBalSheetComp1.Tables(0)
-                Assert.Equal({"1000|750.00|0.00", "2400|150.00|0.00", "3100|600.00|0.00"}, Rows(table, "{0}|{1:0.00}|{2:0.00}", "GLNumber", "Balance", "BalancePer2").Where(Function(r) Not r.EndsWith("|0.00|0.00")).ToArray())
+                Assert.Equal({"1000|750.00|0.00", "1200|200.00|200.00", "2400|150.00|0.00", "3000|200.00|200.00", "3100|600.00|0.00"}, Rows(table, "{0}|{1:0.00}|{2:0.00}", "GLNumber", "Balance", "BalancePer2").Where(Function(r) Not r.EndsWith("|0.00|0.00")).ToArray())
             End Using
         End Sub
 
@@ -259,12 +260,12 @@ Namespace Reports
             Dim filter As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(clFinancialReportPreview).Assembly.GetType("NorreLio.PalladiumEnterprise.ucRptSegmentFilter", True))
             Activator.CreateInstance(GetType(clFinancialReportPreview), "TrialBalance", "", "RENT", #6/30/2026#, filter, False, False, 0L)
             Dim table As DataTable = CType(filter.myDataSet, DataSet).Tables(0)
-            Assert.Equal({"1000|750.00|0.00|0.00|400.00|350.00|0.00", "2400|0.00|150.00|0.00|0.00|0.00|150.00", "4000|0.00|1000.00|0.00|0.00|0.00|1000.00", "6000|400.00|0.00|400.00|0.00|800.00|0.00"},
+            Assert.Equal({"1000|750.00|0.00|0.00|400.00|350.00|0.00", "1200|200.00|0.00|0.00|0.00|200.00|0.00", "2400|0.00|150.00|0.00|0.00|0.00|150.00", "3000|0.00|200.00|0.00|0.00|0.00|200.00", "4000|0.00|1000.00|0.00|0.00|0.00|1000.00", "6000|400.00|0.00|400.00|0.00|800.00|0.00"},
                          Rows(table, "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}|{6:0.00}", "intGLNumber", "Debits", "Credits", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
             Assert.Equal(Sum(table, "decSumDebit"), Sum(table, "decSumCredit"))
             Activator.CreateInstance(GetType(clFinancialReportPreview), "Balancesheet", "", "RENT", #6/30/2026#, filter, False, False, 0L)
             table = CType(filter.myDataSet, DataSet).Tables(0)
-            Assert.Equal({"2400|150.00|||150.00|0.00", "3100|600.00|||600.00|0.00", "1000|750.00|0.00|400.00|350.00|0.00"},
+            Assert.Equal({"2400|150.00|||150.00|0.00", "1200|200.00|||200.00|0.00", "3000|200.00|||200.00|0.00", "3100|600.00|||600.00|0.00", "1000|750.00|0.00|400.00|350.00|0.00"},
                          Rows(table.Select("Balance <> 0 OR decJDebit <> 0 OR decJCredit <> 0").CopyToDataTable(), "{0}|{1:0.00}|{2:0.00}|{3:0.00}|{4:0.00}|{5:0.00}", "intGLNumber", "Balance", "decJDebit", "decJCredit", "decSumDebit", "decSumCredit"))
             Activator.CreateInstance(GetType(clFinancialReportPreview), "IncomeStatement", "", "RENT", #1/1/2026#, #6/30/2026#, filter, False, False, 0L)
             table = CType(filter.myDataSet, DataSet).Tables(0)

@@ -20,8 +20,9 @@ Namespace Reports
 
         Private Sub CreateStock(ParamArray strExtraSql() As String)
             Dim lst As New List(Of String) From {
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc) VALUES ('MAIN', 0, 'Main store'), ('BRANCH', 0, 'Branch')",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAvail, decValue) VALUES ('WIDGET', 'MAIN', 6, 6, 60), ('WIDGET', 'BRANCH', 4, 4, 40)",
+                "INSERT INTO tblInvLoc (strLocName, intType, strDesc) VALUES ('BRANCH', 0, 'Branch')",
+                "UPDATE tblInvExt SET decOnHand = 6, decAvail = 6, decValue = 60 WHERE strPartNumber = 'WIDGET' AND strLocName = 'MAIN'",
+                "INSERT INTO tblInvExt (strPartNumber, strLocName, decOnHand, decAvail, decValue) VALUES ('WIDGET', 'BRANCH', 4, 4, 40)",
                 "UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
                 "INSERT INTO tblInvTracking (lngInvTrackID, dteJournalDate, intModule, strSource, strComment, lngJourID, strUserName) VALUES (1, '2026-06-01', 2, 'PI-000000001', 'Acme Supplies', 1, 'Administrator'), (2, '2026-06-10', 1, 'INV-000000001', 'Blue Bay Traders', 2, 'Administrator')",
                 "INSERT INTO tblInvTrackingDT (lngInvTrackID, intLineNo, strPartNumber, strLocName, decQty, decValue, decQtyIn, decQtyOut, decValueIn, decValueOut, decRevenue) VALUES " &
@@ -66,8 +67,8 @@ Namespace Reports
                     s.optCategory.Checked = True
                     Pick(s.lvwItems, "GEN")
                 End Sub, Function(f) ReportSetupRun.Field(Of arInvSynSum)(f, "aReport").DsInvSynSum1.Tables("tblInvSyn"))
-            Assert.Equal({"WIDGET 10.00 10.00 100.00 GEN"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00} {4}", "PartNumber", "OnHand", "UnitCost", "Value", "Grouping"))
-            ' The detail lists each store.
+            Assert.Equal({"GADGET 4.00 25.00 100.00 GEN", "WIDGET 10.00 10.00 100.00 GEN"}, Text(rows, "{0} {1:0.00} {2:0.00} {3:0.00} {4}", "PartNumber", "OnHand", "UnitCost", "Value", "Grouping"))
+            ' The detail lists each store (the sample's gadgets at MAIN too).
             rows = Run(Of frmRptInvSyn, frmRptInvSynSetup)(New frmRptInvSyn,
                 Sub(s)
                     s.optCurrent.Checked = True
@@ -75,7 +76,7 @@ Namespace Reports
                     s.optCategory.Checked = True
                     Pick(s.lvwItems, "GEN")
                 End Sub, Function(f) ReportSetupRun.Field(Of arInvSyn)(f, "aReportDT").DsInvSyn1.Tables("tblInvSyn"))
-            Assert.Equal({"BRANCH 4.00 40.00", "MAIN 6.00 60.00"}, Text(rows, "{0} {1:0.00} {2:0.00}", "Location", "OnHand", "Value").OrderBy(Function(s) s, StringComparer.Ordinal))
+            Assert.Equal({"BRANCH 4.00 40.00", "MAIN 4.00 100.00", "MAIN 6.00 60.00"}, Text(rows, "{0} {1:0.00} {2:0.00}", "Location", "OnHand", "Value").OrderBy(Function(s) s, StringComparer.Ordinal))
             ' By location, the branch alone.
             rows = Run(Of frmRptInvSynLoc, frmRptInvSynLocSetup)(New frmRptInvSynLoc,
                 Sub(s)

@@ -8569,6 +8569,11 @@ CREATE TABLE [dbo].[tblTenderTypes] (
 )
 GO
 
+-- The on-account tender (bitAccount): a sale on it goes onto the customer's account, and the
+-- invoice's payment box is held on it while receipts on invoices are off (tblCoOpts.bitInvRec).
+INSERT INTO [dbo].[tblTenderTypes] ([strName], [strDescription], [bitInActive], [bitAccount], [intDisplayOrder], [bitSalesInvoice], [strIPAddress], [intPortNum]) VALUES (N'Account', N'On account', 0, 1, 0, 1, N'', 0)
+GO
+
 CREATE TABLE [dbo].[tblTerms] (
     [strTerm] nvarchar(100) NULL,
     [intAllowedIn] int NULL,

@@ -1,6 +1,6 @@
 -- InstallCompany: a small sample company, run by CASSBAS after CreateDB on the same database.
 -- Home currency, the Administrator user, company and POS options, a few accounts, customers,
--- vendors and items.
+-- vendors and items, and a stock location holding the items.
 -- The Administrator's password is "admin": tblUsers.strPassword holds what the program compares,
 -- Base64 of the SHA-384 hash of the password's UTF-16 bytes (cUserShort.TestPasswordMatches).
 
@@ -560,6 +560,27 @@ INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSellin
 INSERT INTO tblInvPrice (uidPriceBasedID, strPartNumber, strPricelist, decSelling) VALUES ('5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13', 'INSTALL', 'REGULAR', 0);
 UPDATE tblInvCat SET intAlertOnMinMarginPerc = 0;
 UPDATE tblCustomers SET strPricelist = 'REGULAR', strTerm = '30 Days', strVAT = '', strCellPhone = '', intDelMethod = 0, intPartialBackorders = 0, strMatrixType = '', strStreet2 = '', strSuburb = '', strProvince = '', strPostal = '', strCountry = 'South Africa', strTenderType = '', intNAPrintMethod = 0;
+GO
+
+-- The stock: one store, MAIN, that sells, receives and takes returns, with one shelf (bin A1) that
+-- receives and stocks; Administrator's default location. The items are kept there
+-- under their account sets (stock on the Inventory account, the service's revenue on Sales), the
+-- stock items in the shelf: 10 widgets at 10.00 and 4 gadgets at 25.00 as opening balances (as
+-- the opening balance entry keeps them: on hand and opening quantity and value), their 200.00 on
+-- the Inventory account against Retained Earnings, so the ledger balances.
+INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000');
+INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('SERVICE', '1200', 'Services', 0, 1, 0, '4000', '5000', '6000');
+INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitVendReturn, bitCustReturn, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1, 1, 1);
+INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitPickingBin, bitReceivingBin, bitProductionBin, bitStockingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 1, 0, 1, 0);
+UPDATE tblUsers SET strLocName = 'MAIN' WHERE strUserName = 'Administrator';
+UPDATE tblInv SET strAcctSet = CASE WHEN intType = 1 THEN 'STOCK' ELSE 'SERVICE' END;
+UPDATE tblInv SET decSumOnHand = 10, decSumAvail = 10, decSumValue = 100, decSumOpenQty = 10, decSumOpenValue = 100 WHERE strPartNumber = 'WIDGET';
+UPDATE tblInv SET decSumOnHand = 4, decSumAvail = 4, decSumValue = 100, decSumOpenQty = 4, decSumOpenValue = 100 WHERE strPartNumber = 'GADGET';
+INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, decOpenQty, decOpenValue, bitInactive, bitDefault)
+SELECT strPartNumber, 'MAIN', strAcctSet, decSumOnHand, 0, decSumAvail, 0, decSumValue, decSumOpenQty, decSumOpenValue, 0, 1 FROM tblInv;
+INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, decMaximumQty, bitAllowed, bitDefault, decOpenQty, decOpenValue)
+SELECT i.strPartNumber, b.strLocName, b.lngId, i.decSumAvail, 0, i.decSumOnHand, 0, 1, 1, i.decSumOpenQty, i.decSumOpenValue FROM tblInv i, tblInvLocBin b WHERE i.intType = 1 AND b.strLocName = 'MAIN' AND b.strBinCode = 'A1';
+UPDATE tblAccounts SET decOpenBalance = 200, decBalance = 200, bitUsed = 1 WHERE intGLNumber IN ('1200', '3000');
 GO
 
 -- Value added tax: one definition (input and output accounts) and the standard-rated and exempt codes for all journals.
