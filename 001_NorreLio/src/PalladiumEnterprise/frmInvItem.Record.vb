@@ -134,7 +134,7 @@ Partial Public Class frmInvItem
         Finally
             If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
-        If strDefault = "" Then strDefault = strDefaultLocation
+        If strDefault = "" Then strDefault = If(strDefaultLocation, "")
         cboDefaultLoc.SelectedIndex = cboDefaultLoc.Items.IndexOf(strDefault)
         blnTpgLocationLoaded = True
         GoodToGo()

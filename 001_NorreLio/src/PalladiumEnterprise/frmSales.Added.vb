@@ -16,6 +16,14 @@ Partial Public Class frmSales
         ' The document pickers' period, as the delivery advice and quote forms start theirs.
         dtePickerStartDate = DateAdd(DateInterval.Month, -1, mSysVariables.dteSessionDate)
         dtePickerEndDate = mSysVariables.dteCurrentYearEnds
+        ' The record and customer names in the captions, as the delivery advice's load puts them.
+        btnRecord.Text = mSystemVariables.PL_NameRecord
+        mnuFileRecord.Text = mnuFileRecord.Text.Replace("#Rec#", IIf(mSystemVariables.PL_NameRecord.StartsWith("R"), "&" & mSystemVariables.PL_NameRecord, mSystemVariables.PL_NameRecord))
+        lblCust.Text = mSystemVariables.PL_NameCustomer & ":"
+        mnuNavPrevious.Text = "&Previous Document (" & mSystemVariables.PL_NameCustomer & ")"
+        mnuNavNext.Text = "&Next Document (" & mSystemVariables.PL_NameCustomer & ")"
+        mnuChangeCust.Text = mnuChangeCust.Text.Replace("#Cust#", mSystemVariables.PL_NameCustomer)
+        mnuFileEditChangeCust.Text = mnuFileEditChangeCust.Text.Replace("#Cust#", mSystemVariables.PL_NameCustomer)
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 

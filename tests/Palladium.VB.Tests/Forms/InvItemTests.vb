@@ -109,6 +109,28 @@ Namespace Forms
             End Using
         End Sub
 
+        <Fact>
+        Public Sub CardOpensWithoutADefaultLocation()
+            ' The sample company with no location marked default, the user with none of its own.
+            AccountsTests.CreateSampleCompany(server, "UPDATE tblInvLoc SET bitDefault = 0")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .InvCategories = True, .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            Dim strShown As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Items").Tag))
+                                End Using
+                                Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
+                                    strShown = String.Join("|", frm.cboDefaultLoc.Items.Cast(Of String)()) & "|" & frm.cboDefaultLoc.SelectedIndex
+                                    frm.Cancel_Button.PerformClick()
+                                End Using
+                            End Sub,
+                            Function(dlg) False)
+            ' The locations are listed and none is chosen.
+            Assert.Equal("MAIN|-1", strShown)
+        End Sub
+
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>
         Private Shared Sub Edit(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As Integer, ByVal strValue As String)
             Assert.True(flx.StartEditing(row, col))

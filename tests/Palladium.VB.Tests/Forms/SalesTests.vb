@@ -54,7 +54,7 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             mSysVariables.dteSessionDate = #6/15/2026#
-            Dim strDocType As String = Nothing, strTender As String = Nothing, strDocNumber As String = Nothing
+            Dim strDocType As String = Nothing, strTender As String = Nothing, strDocNumber As String = Nothing, strCaptions As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -65,6 +65,7 @@ Namespace Forms
                                         strDocType = frm.lblDocType.Text
                                         strDocNumber = frm.txtDocNumber.Text
                                         strTender = String.Join(",", frm.cboPayment.Items.Cast(Of String)())
+                                        strCaptions = String.Join("|", frm.btnRecord.Text, frm.mnuFileRecord.Text, frm.mnuChangeCust.Text, frm.lblCust.Text)
                                     End Using
                                 End Sub,
                                 Function(dlg) False)
@@ -75,6 +76,8 @@ Namespace Forms
             Assert.Equal("IN-000000001", strDocNumber)
             ' The company's sales tenders are listed (the on-account tender first, then Cash).
             Assert.Equal("Account,Cash", strTender)
+            ' The record and customer names are put into the captions.
+            Assert.Equal("Record|&Record Document|Change Customer|Customer:", strCaptions)
         End Sub
 
         <Fact>
