@@ -39,9 +39,7 @@ Namespace Forms
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteSessionDate = Date.Today
-            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+            frmMain.LoadSessionDates()
 
             Dim strStock As String = Nothing, strMoves As String = Nothing
             Using main As New frmMain
@@ -80,9 +78,7 @@ Namespace Forms
             mSystemVariables.PL_HomeCurrencyCode = "ZAR"
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
-            mSysVariables.dteSessionDate = Date.Today
-            mSysVariables.dteCurrentYearBegan = Date.Today.AddYears(-1)
-            mSysVariables.dteCurrentYearEnds = Date.Today.AddYears(1)
+            frmMain.LoadSessionDates()
 
             Dim strPicked As String = Nothing
             Using main As New frmMain
