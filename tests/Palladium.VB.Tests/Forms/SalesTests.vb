@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -41,6 +42,7 @@ Namespace Forms
             mSystemVariables.oCurrencyFormat = New clCurrencyFormat
             frmMain.LoadSessionDates()
             mSysVariables.dteMaximumAllowed = #12/31/2026#
+            mSysVariables.dteSessionDate = #6/15/2026#
             Return strCompany
         End Function
 
@@ -75,6 +77,68 @@ Namespace Forms
             Assert.Equal("Account,Cash", strTender)
             ' The record and customer names are put into the captions.
             Assert.Equal("Record|&Record Document|Change Customer|Customer:", strCaptions)
+        End Sub
+
+        ''' <summary>
+        ''' Runs act, then puts back the session settings the program's modules held before it (the
+        ''' start sets the company's own, such as multicurrency and journal consolidation), so the
+        ''' tests after it find the session they set up themselves.
+        ''' </summary>
+        Private Shared Sub KeepingTheSession(ByVal act As Action)
+            Dim fields As Reflection.FieldInfo() = {GetType(mSystemVariables), GetType(mSysVariables), GetType(Global.Palladium.Common.Shared.SystemVariables)}.
+                SelectMany(Function(t) t.GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)).
+                Where(Function(f) Not f.IsLiteral AndAlso Not f.IsInitOnly).ToArray()
+            Dim values As Object() = fields.Select(Function(f) f.GetValue(Nothing)).ToArray()
+            Try
+                act()
+            Finally
+                For i As Integer = 0 To fields.Length - 1
+                    fields(i).SetValue(Nothing, values(i))
+                Next
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' An invoice on the sample company as the program installs it, signed in through the start:
+        ''' the AR panel's Sales item, Blue Bay Traders, two hours of installation at 450.00 taxed at
+        ''' the standard rate, Record. The line is sold from Administrator's default store and the
+        ''' invoice goes on the customer's account (receipts on invoices are off).
+        ''' </summary>
+        <Fact>
+        Public Sub InvoiceIsRecordedOnTheSampleCompanyAsInstalled()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Dim strInvoice As String = Nothing, strLine As String = Nothing
+            KeepingTheSession(
+                Sub()
+                    Using main As frmMain = StartSession.Start(server, strCompany)
+                        Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                        DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+                        Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                            ' What the customer picker's OK leads to, then the line typed.
+                            frm.txtCustNumber.Text = "Blue Bay Traders"
+                            frm.SetCustomer(False)
+                            Edit(frm.flxSales, 1, 1, "INSTALL")
+                            Edit(frm.flxSales, 1, 4, "2")
+                            Edit(frm.flxSales, 1, 8, "450")
+                            Edit(frm.flxSales, 1, 11, "S")
+                            strLine = CStr(frm.flxSales(1, 3)) & "|" & frm.cboPayment.Text
+                            DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                                Function(dlg)
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                    dlg.DialogResult = DialogResult.Yes
+                                    Return True
+                                End Function)
+                            strInvoice = frm.txtDocNumber.Text
+                        End Using
+                    End Using
+                End Sub)
+            Assert.Equal("MAIN|Account", strLine)
+            Assert.Equal("IN-000000001", strInvoice)
+            ' 2 × 450.00 + 15 % on Blue Bay's account: receivable debited, sales and VAT credited.
+            Assert.Equal("1035.00|1035.00", Scalar(strCompany, "SELECT CAST(CAST(decTotal AS decimal(19,2)) AS varchar) + '|' + (SELECT CAST(CAST(decBalDue AS decimal(19,2)) AS varchar) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders') FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001'"))
+            Assert.Equal("1035.00|-135.00|-900.00|0.00", Scalar(strCompany, "SELECT " & String.Join(" + '|' + ", {"E.intGLNumber = '1100'", "E.intGLNumber = '2400'", "E.intGLNumber = '4000'", "1 = 1"}.Select(Function(strWhich) "CAST(CAST(SUM(CASE WHEN " & strWhich & " THEN E.decDebits - E.decCredits ELSE 0 END) AS decimal(19,2)) AS varchar)")) &
+                                                                         " FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001'"))
         End Sub
 
         <Fact>
