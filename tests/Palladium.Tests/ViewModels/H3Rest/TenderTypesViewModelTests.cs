@@ -35,7 +35,7 @@ namespace Palladium.Tests.ViewModels.H3Rest
             var vm = new TenderTypesViewModel();
             bool closed = false;
             vm.eventCloseAddForm += () => closed = true;
-            await Until(() => vm.TenderTypes.Count == 2);
+            await Until(() => vm.TenderTypes.Count == 3); // with the on-account tender every company has
 
             vm.OpenAddFormCommand.Execute(false);
             Assert.Equal(3, vm.DisplayOrder);
