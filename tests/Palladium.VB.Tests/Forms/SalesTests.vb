@@ -80,25 +80,6 @@ Namespace Forms
         End Sub
 
         ''' <summary>
-        ''' Runs act, then puts back the session settings the program's modules held before it (the
-        ''' start sets the company's own, such as multicurrency and journal consolidation), so the
-        ''' tests after it find the session they set up themselves.
-        ''' </summary>
-        Private Shared Sub KeepingTheSession(ByVal act As Action)
-            Dim fields As Reflection.FieldInfo() = {GetType(mSystemVariables), GetType(mSysVariables), GetType(Global.Palladium.Common.Shared.SystemVariables)}.
-                SelectMany(Function(t) t.GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)).
-                Where(Function(f) Not f.IsLiteral AndAlso Not f.IsInitOnly).ToArray()
-            Dim values As Object() = fields.Select(Function(f) f.GetValue(Nothing)).ToArray()
-            Try
-                act()
-            Finally
-                For i As Integer = 0 To fields.Length - 1
-                    fields(i).SetValue(Nothing, values(i))
-                Next
-            End Try
-        End Sub
-
-        ''' <summary>
         ''' An invoice on the sample company as the program installs it, signed in through the start:
         ''' the AR panel's Sales item, Blue Bay Traders, two hours of installation at 450.00 taxed at
         ''' the standard rate, Record. The line is sold from Administrator's default store and the
@@ -108,31 +89,28 @@ Namespace Forms
         Public Sub InvoiceIsRecordedOnTheSampleCompanyAsInstalled()
             Dim strCompany As String = server.CreateSampleCompany()
             Dim strInvoice As String = Nothing, strLine As String = Nothing
-            KeepingTheSession(
-                Sub()
-                    Using main As frmMain = StartSession.Start(server, strCompany)
-                        Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
-                        DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
-                        Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
-                            ' What the customer picker's OK leads to, then the line typed.
-                            frm.txtCustNumber.Text = "Blue Bay Traders"
-                            frm.SetCustomer(False)
-                            Edit(frm.flxSales, 1, 1, "INSTALL")
-                            Edit(frm.flxSales, 1, 4, "2")
-                            Edit(frm.flxSales, 1, 8, "450")
-                            Edit(frm.flxSales, 1, 11, "S")
-                            strLine = CStr(frm.flxSales(1, 3)) & "|" & frm.cboPayment.Text
-                            DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
-                                Function(dlg)
-                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
-                                    If dlg.GetType().Name <> "MessageBoxForm" Then Return False
-                                    dlg.DialogResult = DialogResult.Yes
-                                    Return True
-                                End Function)
-                            strInvoice = frm.txtDocNumber.Text
-                        End Using
-                    End Using
-                End Sub)
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+                Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                    ' What the customer picker's OK leads to, then the line typed.
+                    frm.txtCustNumber.Text = "Blue Bay Traders"
+                    frm.SetCustomer(False)
+                    Edit(frm.flxSales, 1, 1, "INSTALL")
+                    Edit(frm.flxSales, 1, 4, "2")
+                    Edit(frm.flxSales, 1, 8, "450")
+                    Edit(frm.flxSales, 1, 11, "S")
+                    strLine = CStr(frm.flxSales(1, 3)) & "|" & frm.cboPayment.Text
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                        Function(dlg)
+                            ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                    strInvoice = frm.txtDocNumber.Text
+                End Using
+            End Using
             Assert.Equal("MAIN|Account", strLine)
             Assert.Equal("IN-000000001", strInvoice)
             ' 2 × 450.00 + 15 % on Blue Bay's account: receivable debited, sales and VAT credited.
