@@ -28,9 +28,7 @@ Namespace Forms
                 dir = dir.Parent
             Loop
             Dim batches As New List(Of String)(Regex.Split(File.ReadAllText(Path.Combine(dir.FullName, "001_NorreLio", "src", "PalladiumEnterprise", "PalladiumCASSBAS", "InstallCompany.sql")), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase))
-            batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('MAIN', 0, 'Main store', 1)")
             batches.Add("INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault) VALUES ('SHOP', 0, 'Shop', 0)")
-            batches.Add("INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')")
             batches.Add("UPDATE tblInvCat SET bitDefault = 1 WHERE strCategory = 'GEN'")
             Dim strCompany As String = server.CreateCompany(batches.ToArray())
             mSysVariables.PL_CurrentConnectionString = strCompany
@@ -108,6 +106,28 @@ Namespace Forms
                 ' The card's price went to the REGULAR list's period (the session date's), one row kept up to date.
                 Assert.Equal("30|1", value("SELECT CAST(CAST(MAX(decSelling) AS int) AS varchar) + '|' + CAST(COUNT(*) AS varchar) FROM tblInvPrice WHERE strPartNumber = 'GAD-1' AND strPricelist = 'REGULAR' AND uidPriceBasedID = '5E6D1C2A-0B3F-4A8E-9C71-2D4F6A8B0C13'"))
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub CardOpensWithoutADefaultLocation()
+            ' The sample company with no location marked default, the user with none of its own.
+            AccountsTests.CreateSampleCompany(server, "UPDATE tblInvLoc SET bitDefault = 0")
+            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
+            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .InvCategories = True, .IsAdmin = True}
+            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            Dim strShown As String = Nothing
+            DialogPlay.Play(Sub()
+                                Using panel As New frmMain_Inventory
+                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Items").Tag))
+                                End Using
+                                Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
+                                    strShown = String.Join("|", frm.cboDefaultLoc.Items.Cast(Of String)()) & "|" & frm.cboDefaultLoc.SelectedIndex
+                                    frm.Cancel_Button.PerformClick()
+                                End Using
+                            End Sub,
+                            Function(dlg) False)
+            ' The locations are listed and none is chosen.
+            Assert.Equal("MAIN|-1", strShown)
         End Sub
 
         ''' <summary>Types a value into a grid cell as the user does, so the form's AfterEdit runs.</summary>

@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -32,17 +33,9 @@ Namespace Forms
             End Using
         End Function
 
-        ''' <summary>The sample company with ten widgets in stock and an on-account tender; the session as the invoice tests run it.</summary>
+        ''' <summary>The sample company (ten widgets in its main store, the on-account tender); the session as the invoice tests run it.</summary>
         Friend Shared Function StockedCompany(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String) As String
-            ' Ten widgets (cost 10) in the main store's bin (selling to customers) under a stock account set; a tender on account.
-            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, {
-                "INSERT INTO tblInvLoc (strLocName, intType, strDesc, bitDefault, bitVendReceive, bitCustSale) VALUES ('MAIN', 0, 'Main store', 1, 1, 1)",
-                "INSERT INTO tblInvLocBin (strLocName, strBinCode, strDescription, bitReceivingBin, bitInactive) VALUES ('MAIN', 'A1', 'Shelf', 0, 0)",
-                "INSERT INTO tblInvExtBin (strPartNumber, strLocName, lngBinId, decAvail, decAlloc, decOnHand, bitAllowed, bitDefault) VALUES ('WIDGET', 'MAIN', 1, 10, 0, 10, 1, 1)",
-                "INSERT INTO tblAccountSets (strAcctSet, intGLAsset, strDesc, blnInactive, blnService, blnBuyout, intGLRevenue, intGLExpCOGS, intGLVariance) VALUES ('STOCK', '1200', 'Stock', 0, 0, 0, '4000', '5000', '6000')",
-                "UPDATE tblInv SET strAcctSet = 'STOCK', decSumOnHand = 10, decSumAvail = 10, decSumValue = 100 WHERE strPartNumber = 'WIDGET'",
-                "INSERT INTO tblInvExt (strPartNumber, strLocName, strAcctSet, decOnHand, decAlloc, decAvail, decOnOrder, decValue, bitInactive) VALUES ('WIDGET', 'MAIN', 'STOCK', 10, 0, 10, 0, 100, 0)",
-                "INSERT INTO tblTenderTypes (strName, strDescription, intGLNumber, bitInActive, bitAccount, bitSalesInvoice, intDisplayOrder, strIPAddress, intPortNum) VALUES ('Account', 'On account', '1100', 0, 1, 1, 2, '', 0)"}.Concat(strExtraSql).ToArray())
+            Dim strCompany As String = AccountsTests.CreateSampleCompany(server, strExtraSql)
             Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .IsAdmin = True, .DefaultInvLocation = "MAIN"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
@@ -60,7 +53,7 @@ Namespace Forms
             mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator"}
             mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
             frmMain.LoadSessionDates()
-            Dim strDocType As String = Nothing, strTender As String = Nothing, strDocNumber As String = Nothing
+            Dim strDocType As String = Nothing, strTender As String = Nothing, strDocNumber As String = Nothing, strCaptions As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -71,6 +64,7 @@ Namespace Forms
                                         strDocType = frm.lblDocType.Text
                                         strDocNumber = frm.txtDocNumber.Text
                                         strTender = String.Join(",", frm.cboPayment.Items.Cast(Of String)())
+                                        strCaptions = String.Join("|", frm.btnRecord.Text, frm.mnuFileRecord.Text, frm.mnuChangeCust.Text, frm.lblCust.Text)
                                     End Using
                                 End Sub,
                                 Function(dlg) False)
@@ -79,8 +73,50 @@ Namespace Forms
             Assert.Equal("INVOICE", strDocType)
             ' A new invoice takes the first number (tblLastIDs is empty).
             Assert.Equal("IN-000000001", strDocNumber)
-            ' The company's sales tenders are listed (the sample company's one: Cash).
-            Assert.Equal("Cash", strTender)
+            ' The company's sales tenders are listed (the on-account tender first, then Cash).
+            Assert.Equal("Account,Cash", strTender)
+            ' The record and customer names are put into the captions.
+            Assert.Equal("Record|&Record Document|Change Customer|Customer:", strCaptions)
+        End Sub
+
+        ''' <summary>
+        ''' An invoice on the sample company as the program installs it, signed in through the start:
+        ''' the AR panel's Sales item, Blue Bay Traders, two hours of installation at 450.00 taxed at
+        ''' the standard rate, Record. The line is sold from Administrator's default store and the
+        ''' invoice goes on the customer's account (receipts on invoices are off).
+        ''' </summary>
+        <Fact>
+        Public Sub InvoiceIsRecordedOnTheSampleCompanyAsInstalled()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Dim strInvoice As String = Nothing, strLine As String = Nothing
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+                Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                    ' What the customer picker's OK leads to, then the line typed.
+                    frm.txtCustNumber.Text = "Blue Bay Traders"
+                    frm.SetCustomer(False)
+                    Edit(frm.flxSales, 1, 1, "INSTALL")
+                    Edit(frm.flxSales, 1, 4, "2")
+                    Edit(frm.flxSales, 1, 8, "450")
+                    Edit(frm.flxSales, 1, 11, "S")
+                    strLine = CStr(frm.flxSales(1, 3)) & "|" & frm.cboPayment.Text
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                        Function(dlg)
+                            ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                    strInvoice = frm.txtDocNumber.Text
+                End Using
+            End Using
+            Assert.Equal("MAIN|Account", strLine)
+            Assert.Equal("IN-000000001", strInvoice)
+            ' 2 × 450.00 + 15 % on Blue Bay's account: receivable debited, sales and VAT credited.
+            Assert.Equal("1035.00|1035.00", Scalar(strCompany, "SELECT CAST(CAST(decTotal AS decimal(19,2)) AS varchar) + '|' + (SELECT CAST(CAST(decBalDue AS decimal(19,2)) AS varchar) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders') FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001'"))
+            Assert.Equal("1035.00|-135.00|-900.00|0.00", Scalar(strCompany, "SELECT " & String.Join(" + '|' + ", {"E.intGLNumber = '1100'", "E.intGLNumber = '2400'", "E.intGLNumber = '4000'", "1 = 1"}.Select(Function(strWhich) "CAST(CAST(SUM(CASE WHEN " & strWhich & " THEN E.decDebits - E.decCredits ELSE 0 END) AS decimal(19,2)) AS varchar)")) &
+                                                                         " FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001'"))
         End Sub
 
         <Fact>
