@@ -120,6 +120,11 @@ Partial Public Class frmSalesQuote
         Return If(oResult Is Nothing OrElse IsDBNull(oResult), 0D, CDec(oResult))
     End Function
 
+    ''' <summary>The currency's code follows the currency chosen (both lists hold the currencies in the same order).</summary>
+    Private Sub cboCurrency_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboCurrency.SelectedIndexChanged
+        cboCurrencyCodes.SelectedIndex = cboCurrency.SelectedIndex
+    End Sub
+
     ''' <summary>The quote currency's latest rate on or before the quote's date (1 for home).</summary>
     Private Sub LoadExchangeRate()
         Dim strCurrency As String = cboCurrencyCodes.Text

@@ -5,6 +5,7 @@ Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -99,6 +100,29 @@ Namespace Forms
             ' 3 × 20.00 + 15 % tax; a quote posts nothing: stock stays.
             Assert.Equal("Blue Bay Traders|WIDGET|3|69.00", strReloaded)
             Assert.Equal("10.0000", Scalar(strCompany, "SELECT decOnHand FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+        End Sub
+
+        <Fact>
+        Public Sub QuoteIsRecordedOnTheSampleCompanyAsInstalled()
+            ' The sample company has a second currency, so the start turns multicurrency on.
+            Dim strCompany As String = server.CreateSampleCompany()
+            Dim strQuote As String = Nothing
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Quotes"), Function(dlg) False)
+                Using frm As frmSalesQuote = Application.OpenForms.OfType(Of frmSalesQuote)().Single()
+                    DialogPlay.Play(Sub() RecordQuote(frm),
+                        Function(dlg)
+                            ' Yes to "Sales Person is Blank. Do you want to continue?".
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                    strQuote = frm.txtDocNumber.Text
+                End Using
+            End Using
+            Assert.Equal("QS-000000001", strQuote)
+            Assert.Equal("ZAR|69.00", Scalar(strCompany, "SELECT strCurrency + '|' + CAST(CAST(decTotal AS decimal(19,2)) AS varchar) FROM tblOrderDocQ WHERE strOrdDocID = 'QS-000000001'"))
         End Sub
 
         <Fact>
