@@ -10,6 +10,7 @@ Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Reports
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -105,6 +106,34 @@ Namespace Forms
                 Assert.Equal("7.0000|17.5000|7.0000", value("SELECT CAST(E.decOnHand AS varchar) + '|' + CAST(E.decValue AS varchar) + '|' + CAST(B.decOnHand AS varchar) FROM tblInvExt E JOIN tblInvExtBin B ON B.strPartNumber = E.strPartNumber AND B.strLocName = E.strLocName WHERE E.strPartNumber = 'WID-1'"))
                 Assert.Equal("-7.50|7.50", value("SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '6200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub CountIsRecordedOnTheSampleCompanyAsInstalled()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_Inventory")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Stock Count"), Function(dlg) False)
+                Using frm As frmInvCountNew = Application.OpenForms.OfType(Of frmInvCountNew)().Single()
+                    ' The sample's ten widgets counted as eight, its four gadgets as four.
+                    frm.optActual.Checked = True
+                    Assert.Equal("GADGET|WIDGET", CStr(frm.flxAdjustment(1, 1)) & "|" & CStr(frm.flxAdjustment(2, 1)))
+                    PurchasesTests.Edit(frm.flxAdjustment, 1, 6, "4")
+                    PurchasesTests.Edit(frm.flxAdjustment, 2, 6, "8")
+                    frm.txtComment.Text = "Opening count"
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                        Function(dlg)
+                            ' Yes to setting the blank entry line to zero, and to recording.
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                    Assert.Equal("IAJ-000000001", frm.lblDocNumber.Text)
+                End Using
+            End Using
+            ' Two widgets short at 10.00 written off: stock account credited, write-off account debited.
+            Assert.Equal("8.0000|4.0000", PurchasesTests.Scalar(strCompany, "SELECT CAST(decOnHand AS varchar) + '|' + (SELECT CAST(decOnHand AS varchar) FROM tblInvExt WHERE strPartNumber = 'GADGET') FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("-20.00|20.00", PurchasesTests.Scalar(strCompany, "SELECT CAST(CAST(SUM(CASE WHEN intGLNumber = '1200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(CASE WHEN intGLNumber = '6200' THEN decDebits - decCredits ELSE 0 END) AS decimal(19,2)) AS varchar) FROM tblJournalEnt"))
         End Sub
 
     End Class

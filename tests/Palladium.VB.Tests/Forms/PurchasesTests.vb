@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -292,6 +293,29 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
             Assert.Equal("15.0000|5.0000", Scalar(strCompany, "SELECT CAST(SUM(X.decOnHand) AS varchar) + '|' + (SELECT CAST(SUM(decQty) AS varchar) FROM tblInvoiceDocPDTBin) FROM tblInvExt X WHERE X.strPartNumber = 'WIDGET'"))
+        End Sub
+
+        <Fact>
+        Public Sub InvoiceIsRecordedOnTheSampleCompanyAsInstalled()
+            ' Acme Supplies buys on account (its default tender); the ship-to is typed.
+            Dim strCompany As String = server.CreateSampleCompany()
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AP")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Purchases"), Function(dlg) False)
+                Using pi As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
+                    PickAcme(pi)
+                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
+                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 4, "2"), Function(dlg) False)
+                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 10, "12.50"), Function(dlg) False)
+                    pi.txtVendInvNo.Text = "ACME-1"
+                    pi.txtShipTo.Text = "Main store"
+                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal("PI-000000001", pi.txtDocNumber.Text)
+                End Using
+            End Using
+            ' 2 × 12.50 + 15 % owed to Acme; stock in to the sample's ten; the journal balanced.
+            Assert.Equal("12.0000|28.75", Scalar(strCompany, "SELECT CAST(SUM(decOnHand) AS varchar) + '|' + (SELECT CAST(CAST(decBalDue AS decimal(19,2)) AS varchar) FROM tblVendors WHERE strVendName = 'Acme Supplies') FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("28.75|28.75", Scalar(strCompany, "SELECT CAST(CAST(SUM(E.decDebits) AS decimal(19,2)) AS varchar) + '|' + CAST(CAST(SUM(E.decCredits) AS decimal(19,2)) AS varchar) FROM tblInvoiceDocP P INNER JOIN tblJournalEnt E ON E.lngJourID = P.lngJourID WHERE P.strInvPDocID = 'PI-000000001'"))
         End Sub
 
     End Class
