@@ -110,22 +110,19 @@ Namespace Forms
 
         <Fact>
         Public Sub CardOpensWithoutADefaultLocation()
-            ' The sample company with no location marked default, the user with none of its own.
-            AccountsTests.CreateSampleCompany(server, "UPDATE tblInvLoc SET bitDefault = 0")
-            Call New Global.Palladium.BusinessService.ManageConnectionString().SetConnectionString()
-            mSystemVariables.PL_oCurrentUser = New cUser With {.UserName = "Administrator", .InvCategories = True, .IsAdmin = True}
-            mSysVariables.PL_UserSettings = New clUserSet(mSystemVariables.cn, False, "Administrator")
+            ' The sample company with no location marked default, opened from the start.
             Dim strShown As String = Nothing
-            DialogPlay.Play(Sub()
-                                Using panel As New frmMain_Inventory
-                                    OpenModuleForm(CStr(panel.lvwMenu.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "Items").Tag))
-                                End Using
-                                Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
-                                    strShown = String.Join("|", frm.cboDefaultLoc.Items.Cast(Of String)()) & "|" & frm.cboDefaultLoc.SelectedIndex
-                                    frm.Cancel_Button.PerformClick()
-                                End Using
-                            End Sub,
-                            Function(dlg) False)
+            Using main As frmMain = Start.StartSession.Start(server, AccountsTests.CreateSampleCompany(server, "UPDATE tblInvLoc SET bitDefault = 0"))
+                Dim panel As Form = Start.StartSession.OpenPanel(main, "frmMain_Inventory")
+                DialogPlay.Play(Sub()
+                                    Start.StartSession.DoubleClick(panel, "Items")
+                                    Using frm As frmInvItem = Application.OpenForms.OfType(Of frmInvItem)().Single()
+                                        strShown = String.Join("|", frm.cboDefaultLoc.Items.Cast(Of String)()) & "|" & frm.cboDefaultLoc.SelectedIndex
+                                        frm.Cancel_Button.PerformClick()
+                                    End Using
+                                End Sub,
+                                Function(dlg) False)
+            End Using
             ' The locations are listed and none is chosen.
             Assert.Equal("MAIN|-1", strShown)
         End Sub
