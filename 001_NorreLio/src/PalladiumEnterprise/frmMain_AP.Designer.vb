@@ -101,7 +101,7 @@ Partial Class frmMain_AP
         ListViewItem5.Group = ListViewGroup2
         ListViewItem5.Tag = "frmVendors"
         ListViewItem6.Group = ListViewGroup2
-        ListViewItem6.Tag = "frmVendorCat"
+        ListViewItem6.Tag = "frmVendorCats"
         Me.lvwMenu.Items.AddRange(New System.Windows.Forms.ListViewItem() {ListViewItem1, ListViewItem2, ListViewItem3, ListViewItem4, ListViewItem5, ListViewItem6})
         Me.lvwMenu.MultiSelect = False
         Me.lvwMenu.Name = "lvwMenu"

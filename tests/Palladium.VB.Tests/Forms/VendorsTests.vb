@@ -7,6 +7,7 @@ Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -224,6 +225,66 @@ Namespace Forms
                 Assert.Equal("WIDGET|2|Harbour Hardware|Durban|Acme Supplies|WIDGET|5", CStr(cmd.ExecuteScalar()))
             End Using
         End Sub
+
+        <Fact>
+        Public Sub PayablesPanelsVendorCategoriesItemAddsRenamesWithAUserAllowedAndDeletesACategory()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AP")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Vendors"), Function(dlg) False)
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Vendor Categories"), Function(dlg) False)
+                Dim vendors As frmVendors = Application.OpenForms.OfType(Of frmVendors)().Single()
+                Dim frm As frmVendorCats = Application.OpenForms.OfType(Of frmVendorCats)().Single()
+                OnCategoryCard(Sub() frm.btnNew.PerformClick(), Sub(card)
+                                                                    card.txtItem.Text = "FREIGHT"
+                                                                    card.txtDesc.Text = "Freight carriers"
+                                                                End Sub)
+                Assert.Equal("FREIGHT;GENERAL", CardCategories(vendors))
+                frm.lvwCategories.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "FREIGHT").Selected = True
+                OnCategoryCard(Sub() frm.btnEdit.PerformClick(), Sub(card)
+                                                                     card.txtItem.Text = "CARRIERS"
+                                                                     card.TabControl1.SelectedTab = card.tpgSecurity
+                                                                     card.chkEnableSecurity.Checked = True
+                                                                     card.lstNoAccess.SelectedItem = "Administrator"
+                                                                     card.cmdSecAdd.PerformClick()
+                                                                 End Sub)
+                Assert.Equal("CARRIERS;GENERAL", CardCategories(vendors))
+                Assert.Equal("CARRIERS|Freight carriers|Administrator", PurchasesTests.Scalar(strCompany, "SELECT C.strVendCategory + '|' + C.strDesc + '|' + S.strUserName FROM tblVendorCat C INNER JOIN tblVendorCatSec S ON S.strVendCategory = C.strVendCategory"))
+                frm.lvwCategories.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "CARRIERS").Selected = True
+                DialogPlay.Play(Sub() frm.btnDelete.PerformClick(), Function(dlg) False)
+                Assert.Equal("GENERAL", CardCategories(vendors))
+                Assert.Equal("GENERAL", String.Join(";", frm.lvwCategories.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text)))
+            End Using
+            Assert.Equal("0", PurchasesTests.Scalar(strCompany, "SELECT COUNT(*) FROM tblVendorCatSec"))
+        End Sub
+
+        ''' <summary>Runs act and, on the vendor category card it opens, fills it and presses OK.</summary>
+        Private Shared Sub OnCategoryCard(ByVal act As Action, ByVal fill As Action(Of frmVendorCat))
+            Dim blnFilled As Boolean = False
+            DialogPlay.Play(act,
+                Function(dlg)
+                    Dim card As frmVendorCat = TryCast(dlg, frmVendorCat)
+                    If card Is Nothing OrElse blnFilled Then Return False
+                    blnFilled = True
+                    fill(card)
+                    card.OK_Button.PerformClick()
+                    Return True
+                End Function)
+        End Sub
+
+        ''' <summary>The categories a new vendor's card offers (the card is cancelled).</summary>
+        Private Shared Function CardCategories(ByVal vendors As frmVendors) As String
+            Dim strCategories As String = Nothing
+            DialogPlay.Play(Sub() vendors.btnNew.PerformClick(),
+                Function(dlg)
+                    Dim card As frmVendor = TryCast(dlg, frmVendor)
+                    If card Is Nothing Then Return False
+                    strCategories = String.Join(";", card.cboCategory.Items.Cast(Of Object)())
+                    card.DialogResult = DialogResult.Cancel
+                    Return True
+                End Function)
+            Return strCategories
+        End Function
 
     End Class
 
