@@ -23,8 +23,7 @@ Partial Class frmMain_POS
         Me.components = New System.ComponentModel.Container()
         Dim ListViewGroup1 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Processing", System.Windows.Forms.HorizontalAlignment.Left)
         Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Sales", 0)
-        Dim ListViewItem2 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Cash Drawer", 0)
-        Dim ListViewItem3 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Assign Drawers", 0)
+        Dim ListViewItem2 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Cash Drawers", 0)
         Dim ListViewGroup2 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Point of Sale", System.Windows.Forms.HorizontalAlignment.Left)
         Dim ListViewItem4 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Cash Up", 0)
         Dim ListViewItem5 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Variance", 0)
@@ -86,10 +85,8 @@ Partial Class frmMain_POS
         ListViewItem1.Group = ListViewGroup1
         ListViewItem1.Tag = "frmPOSSales"
         ListViewItem2.Group = ListViewGroup1
-        ListViewItem2.Tag = "frmPOSDrawer"
-        ListViewItem3.Group = ListViewGroup1
-        ListViewItem3.Tag = "frmPOSDrawerAssign"
-        Me.lvwMenu.Items.AddRange(New System.Windows.Forms.ListViewItem() {ListViewItem1, ListViewItem2, ListViewItem3})
+        ListViewItem2.Tag = "POSDrawers"
+        Me.lvwMenu.Items.AddRange(New System.Windows.Forms.ListViewItem() {ListViewItem1, ListViewItem2})
         Me.lvwMenu.MultiSelect = False
         Me.lvwMenu.Name = "lvwMenu"
         Me.lvwMenu.Size = New System.Drawing.Size(794, 496)

@@ -1,13 +1,16 @@
 ' 001's point of sale (frmPOSSales): the Point of Sale panel's Sales item opens the till on the
 ' drawer assigned to the user, against the sample company (CreateDB + InstallCompany) on the SQL
-' Server stand-in; the drawer is assigned as the Cash Drawer form records it (a closed session of
-' the day for Administrator, its tender Cash), the cash customer is the sample company's, and the
-' widget is stocked in MAIN.
+' Server stand-in; the drawer is assigned as the drawer list (the panel's Cash Drawers) records it
+' (a session of the day for Administrator, its tender Cash), the cash customer is the sample
+' company's, and the widget is stocked in MAIN.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
+Imports Palladium.ViewModels.PointOfSale
+Imports Palladium.ViewModels.ViewModels.PointOfSale
 Imports Palladium.VB.Tests.Settings
+Imports Palladium.VB.Tests.Start
 Imports Xunit
 
 Namespace Forms
@@ -63,6 +66,65 @@ Namespace Forms
             mSysVariables.dteSessionDate = #6/15/2026#
             Return strCompany
         End Function
+
+        ''' <summary>
+        ''' After the start, a drawer made and assigned to Administrator from the panel's Cash Drawers (the
+        ''' drawer list POSDrawers, which Mono can't show: its New and Assign hand the drawer to the drawer
+        ''' and assign view models as the list does) opens POS ▸ Sales on that drawer.
+        ''' </summary>
+        <Fact>
+        Public Sub DrawerAssignedFromTheDrawerListOpensTheTill()
+            Dim strError As String = Nothing, strDrawer As String = Nothing
+            Using main As frmMain = StartSession.Start(server, AccountsTests.CreateSampleCompany(server))
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_POS")
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Cash Drawers"),
+                                Function(dlg)
+                                    If Not TypeOf dlg Is frmErrorDialog Then Return False
+                                    strError = DirectCast(dlg, frmErrorDialog).txtErrorResolve.Text
+                                    dlg.DialogResult = DialogResult.OK
+                                    Return True
+                                End Function)
+                ' The session's home currency, which the landing page (not made under Mono) hands the view models.
+                Global.Palladium.Common.Shared.SystemVariables.PL_HomeCurrencyCode = mSystemVariables.PL_HomeCurrencyCode
+                Dim drawers As New POSDrawersViewModel
+                AddHandler drawers.EventOpenDrawerForm,
+                    Sub(blnEdit, strName)
+                        Dim card As New POSDrawerViewModel(blnEdit, strName)
+                        card.DrawerName = "TILL1"
+                        card.SelectedTenderTypesList = card.TenderTypesList.Where(Function(t) t.Item = "Cash").Cast(Of Object)().ToList()
+                        ' As the account and customer pickers hand them back.
+                        card.PettyCash = "1000"
+                        card.AccReceipt = "1000"
+                        card.CustName = "Cash Customer"
+                        card.RecordCommand.Execute(Nothing)
+                    End Sub
+                AddHandler drawers.EventOpenAssignDrawerForm,
+                    Sub(strName)
+                        Dim assign As New POSDrawerAssignViewModel(strName)
+                        assign.UserName = assign.UserNames.Single(Function(u) u = "Administrator")
+                        assign.SelectedAllocation = assign.Allocations.Single(Function(t) t.Name = "Cash")
+                        assign.OpenCash = 100D
+                        assign.OkCommand.Execute(Nothing)
+                    End Sub
+                DialogPlay.Play(Sub()
+                                    drawers.NewDrawerCommand.Execute(Nothing)
+                                    drawers.SelectedPOSDrawerEntity = drawers.POSDrawerEntities.Single(Function(d) d.DrawerName = "TILL1")
+                                    drawers.AssignDrawerCommand.Execute(Nothing)
+                                End Sub, Function(dlg) False)
+                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"),
+                                Function(dlg)
+                                    If Not TypeOf dlg Is frmPOSOpenDrawer Then Return False
+                                    dlg.DialogResult = DialogResult.OK
+                                    Return True
+                                End Function)
+                Using frm As frmPOSSales = Application.OpenForms.OfType(Of frmPOSSales)().Single()
+                    strDrawer = frm.tslDrawer.Text
+                End Using
+            End Using
+            ' The item made the WPF list, which Mono can't load (the stand-ins hold no WPF resources) or show.
+            Assert.Contains(strError, {"System.TypeLoadException", "System.PlatformNotSupportedException"})
+            Assert.Equal("TILL1", strDrawer)
+        End Sub
 
         ''' <summary>A widget scanned and paid with 50 in cash: the invoice is posted, the widget leaves the store and the drawer takes the sale.</summary>
         <Fact>
