@@ -28,8 +28,8 @@ namespace Palladium.BusinessService
 
         /// <summary>
         /// The picker's customers: active only when asked, in the currency, of categories the user
-        /// may see, matching the search text, with orders or a balance (Option), the national
-        /// accounts (Consolidated); one page of them.
+        /// may see, matching the search text, with orders or a balance (Option), without the
+        /// branches of a consolidated head office (Consolidated); one page of them.
         /// </summary>
         public IEnumerable<CustomerPickEntity> GetCustomerList(GetCustomerPickerFormDataSetEntity getCustomerPickerFormDataSetEntity)
         {
@@ -48,7 +48,7 @@ namespace Palladium.BusinessService
             "AND (ISNULL(@SQUserName, '') = '' OR strCustCategory IS NULL OR NOT EXISTS (SELECT 1 FROM tblCustomerCatSec S WHERE S.strCustCategory = tblCustomers.strCustCategory) OR EXISTS (SELECT 1 FROM tblCustomerCatSec S WHERE S.strCustCategory = tblCustomers.strCustCategory AND S.strUserName = @SQUserName)) " +
             "AND (ISNULL(@SQSearch, '') = '' OR (@SQExact = 1 AND strCustName = @SQSearch) OR (@SQExact = 0 AND (strCustName LIKE '%' + @SQSearch + '%' OR strCustDesc LIKE '%' + @SQSearch + '%'))) " +
             "AND (@SQOption <> 1 OR ISNULL(decOpenOrders, 0) <> 0) AND (@SQOption <> 2 OR ISNULL(decBalDue, 0) <> 0) " +
-            "AND (@SQConsolidated = 0 OR EXISTS (SELECT 1 FROM tblCustomers C WHERE C.strParentCust = tblCustomers.strCustName))";
+            "AND (@SQConsolidated = 0 OR ISNULL(strParentCust, '') NOT IN (SELECT C.strCustName FROM tblCustomers C WHERE C.intNAPrintMethod = @SQConsolidated))";
 
         private static object PickerValues(GetCustomerPickerFormDataSetEntity page, long skip, int take) => new
         {

@@ -77,6 +77,16 @@ namespace Palladium.Tests.Dal
         }
 
         [Fact]
+        public void ReceiptsNationalAccountCheckLeavesOutOnlyTheBranchesOfAConsolidatedHeadOffice()
+        {
+            Run("INSERT INTO tblCustomers (strCustName, strParentCust, intNAPrintMethod) VALUES ('HEAD1', NULL, 1), ('BRANCH1', 'HEAD1', 0), ('HEAD2', '', 0), ('BRANCH2', 'HEAD2', 0), ('SHOP', NULL, NULL)");
+
+            var rows = _dal.GetDataTableFromStoredProcedure("SPGetCustomers", new[] { new SqlParameter("@HomeCurrencyCode", "ZAR"), new SqlParameter("@CheckNationalAcc", 2) });
+
+            Assert.Equal(new[] { "BRANCH2", "HEAD1", "HEAD2", "SHOP" }, rows.Rows.Cast<DataRow>().Select(r => (string)r["strCustName"]));
+        }
+
+        [Fact]
         public void VendorRevaluationListsTheForeignVendorsNotYetChosenWithTheirBalanceOnTheDay()
         {
             Run("INSERT INTO tblVendors (strVendName, strVendDesc, strCurrency, decBalDue, decBalDueF) VALUES ('V1', 'Home', 'ZAR', 50, 0), ('V2', 'Away', 'USD', 90, 5), ('V3', 'Chosen', 'USD', 10, 1);" +

@@ -57,6 +57,16 @@ namespace Palladium.Tests.Repository
         }
 
         [Fact]
+        public async Task NationalAccountCheckLeavesOutOnlyTheBranchesOfAConsolidatedHeadOffice()
+        {
+            Run("INSERT INTO tblCustomers (strCustName, strParentCust, intNAPrintMethod) VALUES ('HEAD1', NULL, 1), ('BRANCH1', 'HEAD1', 0), ('HEAD2', '', 0), ('BRANCH2', 'HEAD2', 0), ('SHOP', NULL, NULL)");
+            var check = new GetCustomerPickerFormDataSetEntity { Consolidated = 1, PageSize = 10, PageIndex = 1 };
+
+            Assert.Equal(new[] { "BRANCH2", "HEAD1", "HEAD2", "SHOP" }, (await new CustomerDB().GetCustomerList(check)).Select(c => c.CustName));
+            Assert.Equal(4, await new CustomerDB().GetCustomersDataCount(check));
+        }
+
+        [Fact]
         public async Task CustomerWithTransactionsIsNotDeletedAndTheNextNumberCountsOn()
         {
             Run("INSERT INTO tblCustomers (strCustName) VALUES ('CU001'); INSERT INTO tblCustomers (strCustName) VALUES ('CU007');" +

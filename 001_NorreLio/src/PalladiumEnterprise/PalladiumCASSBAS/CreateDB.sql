@@ -22666,8 +22666,9 @@ GO
 -- columns by position (name, description, city, phone, fields 1-6, currency, symbol, balance,
 -- foreign balance, inactive); the balances are text, the currency symbol, a space, then the amount.
 -- @Option: 1 all, 2 with open orders, 3 with balances. @IsActive 1 (Show Inactive) keeps the inactive
--- customers too. Without @SQCurrency every currency is listed. @CheckNationalAcc keeps the customers
--- printed by that national-account method. @SQUserName keeps the customers whose category is open to
+-- customers too. Without @SQCurrency every currency is listed. @CheckNationalAcc (the receipts' check)
+-- leaves out the branches of a consolidated head office (print method 1), whose receipts the head
+-- office takes. @SQUserName keeps the customers whose category is open to
 -- the user (a category with no rows in tblCustomerCatSec is open to all). In revaluation mode
 -- (@IsForeignCurrencyRevaluation) only foreign customers that are not already in @lstGridAccount are
 -- listed, with their balances as at @dteRevaluationDate.
@@ -22701,7 +22702,7 @@ BEGIN
         FROM [dbo].[tblCustomers] k
         WHERE (ISNULL(@IsActive, 0) = 1 OR ISNULL(k.[bitInactive], 0) = 0)
           AND (ISNULL(@SQCurrency, '') = '' OR ISNULL(NULLIF(k.[strCurrency], ''), @HomeCurrencyCode) = @SQCurrency)
-          AND (@CheckNationalAcc IS NULL OR k.[intNAPrintMethod] = @CheckNationalAcc)
+          AND (@CheckNationalAcc IS NULL OR ISNULL(k.[strParentCust], '') NOT IN (SELECT p.[strCustName] FROM [dbo].[tblCustomers] p WHERE p.[intNAPrintMethod] = 1))
           AND (@SQUserName IS NULL OR NOT EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = k.[strCustCategory])
                OR EXISTS (SELECT 1 FROM [dbo].[tblCustomerCatSec] s WHERE s.[strCustCategory] = k.[strCustCategory] AND s.[strUserName] = @SQUserName))
           AND (@Reval = 1 OR ISNULL(@Option, 1) = 1 OR (@Option = 2 AND ISNULL(k.[decOpenOrders], 0) <> 0) OR (@Option = 3 AND ISNULL(k.[decBalDue], 0) <> 0))
