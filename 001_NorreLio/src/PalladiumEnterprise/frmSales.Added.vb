@@ -298,6 +298,8 @@ Partial Public Class frmSales
     ''' <summary>
     ''' Whether the chosen payment type (cboPayment) is an account tender (tblTenderTypes.bitAccount),
     ''' as the contract billing invoices read it: blnOnAccount. An unknown tender leaves it False.
+    ''' The tender's own ledger account (tblTenderTypes.intGLNumber, empty when it has none) is the
+    ''' account its receipt goes to (txtAcctNumber).
     ''' </summary>
     Friend Sub GetPaymentMethodDetails()
         Dim blnCloseCN As Boolean = False
@@ -311,6 +313,8 @@ Partial Public Class frmSales
             cmdTT.Parameters.AddWithValue("@SQstrName", cboPayment.Text)
             Dim objAccount As Object = cmdTT.ExecuteScalar()
             If objAccount IsNot Nothing AndAlso Not IsDBNull(objAccount) Then blnOnAccount = CBool(objAccount)
+            cmdTT.CommandText = "SELECT ISNULL(intGLNumber, '') FROM tblTenderTypes WHERE strName = @SQstrName"
+            txtAcctNumber.Text = CStr(cmdTT.ExecuteScalar())
         Catch
         Finally
             Try

@@ -77,7 +77,11 @@ Partial Public Class frmSales
     ''' invoice, back in for a credit note's negative quantities), the journal through clGLEntry
     ''' (each line's revenue, cost of sales and stock accounts as clInvEntry gives them, each tax
     ''' line's linked account for its tax, the customer's receivable account for the balance), the
-    ''' stock tracking rows on that journal, and the customer's transaction with its balance. On
+    ''' stock tracking rows on that journal, and the customer's transaction with its balance. The
+    ''' header keeps the chosen tender (strPaidBy) and, off account, its ledger account (intAccount).
+    ''' An invoice paid with a tender that is not on account is receipted in the same transaction,
+    ''' as the payment-plan deposits are: a receipts journal (the tender's account debited, the
+    ''' receivable credited) and ProcessReceipt, so the customer owes nothing for it. On
     ''' success the form shows the document as posted (blnPosted); on a failure nothing is written
     ''' and the error is shown.
     ''' </summary>
@@ -107,6 +111,7 @@ Partial Public Class frmSales
         Dim Trans As SqlClient.SqlTransaction = Nothing
         Try
             If Len(txtCustNumber.Text) = 0 Then Throw New InvalidUserOperationException("Select a customer before recording.")
+            GetPaymentMethodDetails()
             If cn.State <> ConnectionState.Open Then cn.Open()
             Trans = cn.BeginTransaction()
 
@@ -142,10 +147,10 @@ Partial Public Class frmSales
 
             'Header
             Dim cmdHead As New SqlClient.SqlCommand("INSERT INTO tblInvoiceDoc (strInvDocID, lngJourID, dteSystemDate, dteJournalDate, dteRequired, strUserName, strCustName, strSoldTo, strShipTo, strReference, " &
-                "decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, strSalesName, strAddInfo, bitReserved, strCurrency, bitIsForeign, " &
+                "decSubTotal, decVAT, decTotal, bitFromSO, strOrdDocID, bitHistoryTrans, strNotes, bitPrinted, bitEmailed, intPaidBy, intAccount, strPaidBy, strSalesName, strAddInfo, bitReserved, strCurrency, bitIsForeign, " &
                 "decSubTotalF, decVATF, decTotalF, decExchange, strTerm, intDept, strField1, strField2, strField3, strField4, strField5, strField6, strField7, strField8, strField9, strField10, strField11, strField12, " &
                 "dteField13, dteField14, decDiscPerc, decDiscAmt, decDiscAmtF, strCNReasonCode, bitBookmark) VALUES (@SQDoc, 0, GETDATE(), @SQDate, @SQReq, @SQUser, @SQCust, @SQSoldTo, @SQShipTo, @SQRef, " &
-                "@SQSub, @SQVAT, @SQTotal, @SQFromSO, @SQOrd, 0, @SQNotes, 0, 0, @SQSales, @SQAddInfo, 0, @SQCurrency, @SQForeign, " &
+                "@SQSub, @SQVAT, @SQTotal, @SQFromSO, @SQOrd, 0, @SQNotes, 0, 0, 0, @SQAccount, @SQPaidBy, @SQSales, @SQAddInfo, 0, @SQCurrency, @SQForeign, " &
                 "@SQSubF, @SQVATF, @SQTotalF, @SQExchange, @SQTerm, @SQDept, @SQF1, @SQF2, @SQF3, @SQF4, @SQF5, @SQF6, @SQF7, @SQF8, @SQF9, @SQF10, @SQF11, @SQF12, " &
                 "@SQF13, @SQF14, @SQDiscPerc, @SQDiscAmt, @SQDiscAmtF, @SQCNReason, @SQBookmark)", cn, Trans)
             With cmdHead.Parameters
@@ -163,6 +168,8 @@ Partial Public Class frmSales
                 .AddWithValue("@SQFromSO", blnSoToInvoice)
                 .AddWithValue("@SQOrd", If(blnSoToInvoice, CObj(strExistingSoNumber), DBNull.Value))
                 .AddWithValue("@SQNotes", txtNotes.Text)
+                .AddWithValue("@SQAccount", If(blnOnAccount, DBNull.Value, CObj(mSysFunctions.GetAccountNumber(txtAcctNumber.Text))))
+                .AddWithValue("@SQPaidBy", cboPayment.Text)
                 .AddWithValue("@SQSales", If(cboSalesPerson.SelectedItem Is Nothing, "", CStr(cboSalesPerson.SelectedItem)))
                 .AddWithValue("@SQAddInfo", txtAddInfo.Text)
                 .AddWithValue("@SQCurrency", strCurrency)
@@ -355,6 +362,26 @@ Partial Public Class frmSales
                 cmdType.ExecuteNonQuery()
             End If
             WriteToTblCustTransDT(cn, Trans, lngCustTrans, blnIsForeign)
+            If Not blnCredit AndAlso Not blnOnAccount AndAlso cboPayment.Text <> "Split Payment" AndAlso Not blnIsISTerm Then
+                Dim oReceiptsJournal As New clGLEntry(Trans, dtpDocDate.Value, strCurrency, decRate, False)
+                With oReceiptsJournal
+                    .CallingModule = clGLEntry.JournalModule.aecjm_CustomersAndSales
+                    .EntryType = clGLEntry.JournalEntryType.aecjet_Receipts
+                    .BankReconType = clGLEntry.BankReconTransModuleTypes.Customer
+                    .BankReconTransType = clGLEntry.BankReconTransTransactionTypes.Receipts
+                    .PayType = clGLEntry.JournalEntryPayType.InvoicePayment
+                    .CustVendGenInvID = txtCustNumber.Text
+                    .Comment = txtCustNumber.Text & " - " & cboPayment.Text
+                    .Source = strDocNumber
+                    .AddEntry(mSysFunctions.GetAccountNumber(txtAcctNumber.Text), Math.Abs(decCredits), False, strDocNumber, intDept)
+                    .AddEntry(strARAccount, Math.Abs(decCredits), True, strDocNumber, intDept, If(blnIsForeign, Math.Abs(nudTotal.Value), 0D))
+                    .uCommit(True, False, False, 0)
+                End With
+                lngNextRCNumber = CLng(New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngRCNumber), 0) + 1 FROM tblLastIDs", cn, Trans).ExecuteScalar())
+                If Not ProcessReceipt(oReceiptsJournal.RETURNTransJournalNumber, lngCustTrans, blnIsForeign, mSysFunctions.GetAccountNumber(txtAcctNumber.Text), nudTotal.Value, 0, nudTotal.Value, cboPayment.SelectedIndex, cboPayment.Text, Trans, GetNextDocNumberReceipts(0)) Then
+                    Throw New InvalidUserOperationException("The receipt number is already in use.")
+                End If
+            End If
             Dim cmdBalance As New SqlClient.SqlCommand("UPDATE tblCustomers SET decBalDue = (SELECT ISNULL(SUM(tblCustTransDT.decAmount),0) FROM tblCustTrans INNER JOIN tblCustTransDT ON tblCustTrans.lngCustTrID = tblCustTransDT.lngCustTrID " &
                 "WHERE tblCustTrans.strCustName = tblCustomers.strCustName AND tblCustTransDT.bitReversed = 0), " &
                 "decYTDPurch = (SELECT ISNULL(SUM(decTotal),0) FROM tblInvoiceDoc WHERE strCustName = tblCustomers.strCustName AND bitHistoryTrans = 0 AND dteJournalDate >= @SQCurrentYrStarts), dteUpdated = GETDATE() WHERE strCustName = @SQCustName", cn, Trans)

@@ -101,7 +101,7 @@ Namespace Forms
                             Return True
                         End Function)
                     pi.txtVendInvNo.Text = "ACME-7"
-                    pi.cboPayment.SelectedItem = "Account"
+                    pi.cboPayment.SelectedItem = "On Account"
                     DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
                     strInvoice = pi.txtDocNumber.Text
                 End Using
@@ -193,7 +193,7 @@ Namespace Forms
                         End Function)
                     pi.txtVendInvNo.Text = "ACME-8"
                     pi.txtShipTo.Text = "Main store"
-                    pi.cboPayment.SelectedItem = "Account"
+                    pi.cboPayment.SelectedItem = "On Account"
                     DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
                     strInvoice = pi.txtDocNumber.Text
                 End Using
@@ -233,7 +233,7 @@ Namespace Forms
                     Assert.Equal("PI-000000001|Acme Supplies", pi.txtDocNumber.Text & "|" & pi.txtVendNumber.Text)
                     DialogPlay.Play(Sub() pi.btnCredit.PerformClick(), Function(dlg) False)
                     pi.txtVendInvNo.Text = "ACME-7R"
-                    pi.cboPayment.SelectedItem = "Account"
+                    pi.cboPayment.SelectedItem = "On Account"
                     DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
                     Assert.Equal("DN-000000001", pi.txtDocNumber.Text)
                 End Using
@@ -258,7 +258,7 @@ Namespace Forms
                                     End Sub, Function(dlg) False)
                     DialogPlay.Play(Sub() pi.btnCredit.PerformClick(), Function(dlg) False)
                     pi.txtVendInvNo.Text = "ACME-8R"
-                    pi.cboPayment.SelectedItem = "Account"
+                    pi.cboPayment.SelectedItem = "On Account"
                     DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
                     Assert.Equal("DN-000000001", pi.txtDocNumber.Text)
                 End Using
@@ -286,7 +286,7 @@ Namespace Forms
                     DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 4, "5"), Function(dlg) False)
                     pi.txtVendInvNo.Text = "ACME-9"
                     pi.txtShipTo.Text = "Main store"
-                    pi.cboPayment.SelectedItem = "Account"
+                    pi.cboPayment.SelectedItem = "On Account"
                     DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
                     Assert.Equal("PI-000000001", pi.txtDocNumber.Text)
                 End Using

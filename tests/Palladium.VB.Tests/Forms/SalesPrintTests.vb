@@ -35,7 +35,7 @@ Namespace Forms
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
                                         frm.txtCustNumber.Text = "Blue Bay Traders"
                                         frm.SetCustomer(False)
-                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.cboPayment.SelectedItem = "On Account"
                                         SalesTests.Edit(frm.flxSales, 1, 1, "WIDGET")
                                         SalesTests.Edit(frm.flxSales, 1, 4, "1")
                                         SalesTests.Edit(frm.flxSales, 1, 8, "20")

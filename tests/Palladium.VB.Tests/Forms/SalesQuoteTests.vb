@@ -226,7 +226,7 @@ Namespace Forms
                                         Edit(pi.flxPurchases, 1, 4, "3")
                                         pi.txtVendInvNo.Text = "ACME-9"
                                         pi.txtShipTo.Text = "Main store"
-                                        pi.cboPayment.SelectedItem = "Account"
+                                        pi.cboPayment.SelectedItem = "On Account"
                                         pi.btnRecord.PerformClick()
                                         strInvoice = pi.txtDocNumber.Text
                                     End Using

@@ -40,7 +40,7 @@ Namespace Forms
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
                                         frm.txtCustNumber.Text = "Blue Bay Traders"
                                         frm.SetCustomer(False)
-                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.cboPayment.SelectedItem = "On Account"
                                         frm.txtReference.Text = "Monthly widgets"
                                         SalesTests.Edit(frm.flxSales, 1, 1, "WIDGET")
                                         SalesTests.Edit(frm.flxSales, 1, 4, "2")

@@ -74,7 +74,7 @@ Namespace Forms
             ' A new invoice takes the first number (tblLastIDs is empty).
             Assert.Equal("IN-000000001", strDocNumber)
             ' The company's sales tenders are listed (the on-account tender first, then Cash).
-            Assert.Equal("Account,Cash", strTender)
+            Assert.Equal("On Account,Cash", strTender)
             ' The record and customer names are put into the captions.
             Assert.Equal("Record|&Record Document|Change Customer|Customer:", strCaptions)
         End Sub
@@ -111,12 +111,66 @@ Namespace Forms
                     strInvoice = frm.txtDocNumber.Text
                 End Using
             End Using
-            Assert.Equal("MAIN|Account", strLine)
+            Assert.Equal("MAIN|On Account", strLine)
             Assert.Equal("IN-000000001", strInvoice)
             ' 2 × 450.00 + 15 % on Blue Bay's account: receivable debited, sales and VAT credited.
             Assert.Equal("1035.00|1035.00", Scalar(strCompany, "SELECT CAST(CAST(decTotal AS decimal(19,2)) AS varchar) + '|' + (SELECT CAST(CAST(decBalDue AS decimal(19,2)) AS varchar) FROM tblCustomers WHERE strCustName = 'Blue Bay Traders') FROM tblInvoiceDoc WHERE strInvDocID = 'IN-000000001'"))
             Assert.Equal("1035.00|-135.00|-900.00|0.00", Scalar(strCompany, "SELECT " & String.Join(" + '|' + ", {"E.intGLNumber = '1100'", "E.intGLNumber = '2400'", "E.intGLNumber = '4000'", "1 = 1"}.Select(Function(strWhich) "CAST(CAST(SUM(CASE WHEN " & strWhich & " THEN E.decDebits - E.decCredits ELSE 0 END) AS decimal(19,2)) AS varchar)")) &
                                                                          " FROM tblInvoiceDoc I INNER JOIN tblJournalEnt E ON E.lngJourID = I.lngJourID WHERE I.strInvDocID = 'IN-000000001'"))
+        End Sub
+
+        ''' <summary>
+        ''' Receipts on invoices and the deposit slip's check of the day's cash sales switched on in
+        ''' the company options, after the start: Cash Customer pays a gadget at 45.00 (tax S) in
+        ''' Cash, Blue Bay Traders takes three widgets at 20.00 on account. The cash invoice is
+        ''' receipted with it into the tender's account and is the day's only cash sale.
+        ''' </summary>
+        <Fact>
+        Public Sub InvoicePaidInCashIsReceiptedAndIsTheDaysCashSale()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Dim decCashSales As Decimal
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Using frm As New frmCompanyOptions
+                    frm.Show()
+                    frm.chkInvReceipts.Checked = True
+                    frm.chkDSValidateDailySales.Checked = True
+                    ' What the save asks for and the sample company leaves to the user.
+                    frm.chkDisableSMS.Checked = False
+                    frm.chkDisablePOS.Checked = False
+                    frm.optPOSEQuantityOnly.Checked = True
+                    frm.optPayCodeConFreeFormat.Checked = True
+                    frm.optRecCodeConFreeFormat.Checked = True
+                    DialogPlay.Play(AddressOf frm.OK_Button.PerformClick, Function(dlg) False)
+                End Using
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                For Each strInvoice As String() In {({"Cash Customer", "Cash", "GADGET", "1", "45"}), ({"Blue Bay Traders", "On Account", "WIDGET", "3", "20"})}
+                    DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+                    Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                        frm.txtCustNumber.Text = strInvoice(0)
+                        frm.SetCustomer(False)
+                        frm.cboPayment.SelectedItem = strInvoice(1)
+                        Edit(frm.flxSales, 1, 1, strInvoice(2))
+                        Edit(frm.flxSales, 1, 4, strInvoice(3))
+                        Edit(frm.flxSales, 1, 8, strInvoice(4))
+                        Edit(frm.flxSales, 1, 11, "S")
+                        DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                            Function(dlg)
+                                ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                                dlg.DialogResult = DialogResult.Yes
+                                Return True
+                            End Function)
+                    End Using
+                Next
+                DialogPlay.Play(Sub() StartSession.DoubleClick(StartSession.OpenPanel(main, "frmMain_Ledger"), "Deposit Slips"), Function(dlg) False)
+                Using frm As frmDepositSlips = Application.OpenForms.OfType(Of frmDepositSlips)().Single()
+                    decCashSales = frm.nudCashSales.Value
+                End Using
+            End Using
+            ' The invoices keep their tenders; Cash Customer's 51.75 is receipted into Cash's account 1000 and it owes nothing.
+            Assert.Equal("IN-000000001|Cash|1000|0.00, IN-000000002|On Account||69.00", Scalar(strCompany, "SELECT STRING_AGG(I.strInvDocID + '|' + I.strPaidBy + '|' + ISNULL(I.intAccount, '') + '|' + CAST(CAST(C.decBalDue AS decimal(19,2)) AS varchar), ', ') FROM tblInvoiceDoc I INNER JOIN tblCustomers C ON C.strCustName = I.strCustName"))
+            Assert.Equal("RC-000000001|Cash Customer|Cash|1000|51.75|51.75", Scalar(strCompany, "SELECT P.strSource + '|' + P.strCustName + '|' + P.strPaidBy + '|' + CAST(P.intBankAcct AS varchar) + '|' + CAST(CAST(P.decAmount AS decimal(19,2)) AS varchar) + '|' + (SELECT CAST(CAST(decBalance AS decimal(19,2)) AS varchar) FROM tblAccounts WHERE intGLNumber = '1000') FROM tblCustPay P"))
+            Assert.Equal(51.75D, decCashSales)
         End Sub
 
         <Fact>
@@ -143,7 +197,7 @@ Namespace Forms
                                         ' What the customer picker's OK leads to; two widgets at 20.00, standard rate, on the first line.
                                         frm.txtCustNumber.Text = "Blue Bay Traders"
                                         frm.SetCustomer(False)
-                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.cboPayment.SelectedItem = "On Account"
                                         Edit(frm.flxSales, 1, 1, "WIDGET")
                                         Edit(frm.flxSales, 1, 4, "2")
                                         Edit(frm.flxSales, 1, 8, "20")
@@ -357,7 +411,7 @@ Namespace Forms
                                         frm.mnuSalesInvoice.PerformClick()
                                     End Using
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
-                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.cboPayment.SelectedItem = "On Account"
                                         frm.btnRecord.PerformClick()
                                         strInvoice = frm.txtDocNumber.Text
                                     End Using
@@ -395,7 +449,7 @@ Namespace Forms
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
                                         frm.txtCustNumber.Text = "Blue Bay Traders"
                                         frm.SetCustomer(False)
-                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.cboPayment.SelectedItem = "On Account"
                                         Edit(frm.flxSales, 1, 1, "WIDGET")
                                         Edit(frm.flxSales, 1, 4, "2")
                                         Edit(frm.flxSales, 1, 11, "S")
@@ -422,7 +476,7 @@ Namespace Forms
                                     Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
                                         frm.txtCustNumber.Text = "Blue Bay Traders"
                                         frm.SetCustomer(False)
-                                        frm.cboPayment.SelectedItem = "Account"
+                                        frm.cboPayment.SelectedItem = "On Account"
                                         Edit(frm.flxSales, 1, 1, "WIDGET")
                                         Edit(frm.flxSales, 1, 4, "2")
                                         Edit(frm.flxSales, 1, 8, "20")

@@ -8546,8 +8546,8 @@ CREATE TABLE [dbo].[tblTenderTypes] (
     [bitCashGuardIntegration] bit NULL DEFAULT 0,
     [bitSalesInvoice] bit NULL DEFAULT 0,
     [bitCashbookIntegration] bit NULL DEFAULT 0,
-    [strIPAddress] nvarchar(255) NULL,
-    [intPortNum] int NULL,
+    [strIPAddress] nvarchar(255) NULL DEFAULT '',
+    [intPortNum] int NULL DEFAULT 0,
     [bitFEFTPrintMerchantCopy] bit NULL DEFAULT 0,
     [strPEDId] nvarchar(100) NULL,
     [bitEFTIntegration] bit NULL DEFAULT 0,
@@ -8571,7 +8571,7 @@ GO
 
 -- The on-account tender (bitAccount): a sale on it goes onto the customer's account, and the
 -- invoice's payment box is held on it while receipts on invoices are off (tblCoOpts.bitInvRec).
-INSERT INTO [dbo].[tblTenderTypes] ([strName], [strDescription], [bitInActive], [bitAccount], [intDisplayOrder], [bitSalesInvoice], [strIPAddress], [intPortNum]) VALUES (N'Account', N'On account', 0, 1, 0, 1, N'', 0)
+INSERT INTO [dbo].[tblTenderTypes] ([strName], [strDescription], [bitInActive], [bitAccount], [intDisplayOrder], [bitSalesInvoice], [strIPAddress], [intPortNum]) VALUES (N'On Account', N'On account', 0, 1, 0, 1, N'', 0)
 GO
 
 CREATE TABLE [dbo].[tblTerms] (
