@@ -467,7 +467,7 @@ namespace Palladium.Common.Shared
         public static string PL_EncryptKeyAirtime { get; set; } = "Palladium.Airtime.DataKey";
         public static string PL_EncryptKeyCloudhosted { get; set; } = "Palladium.CloudHosted.DataKey";
         public static string PL_EncryptKeyOwnership { get; set; } = "Palladium.Ownership.DataKey";
-        public static string PL_HPAddInfoOverdueInterest { get; set; } = string.Empty;
+        public static string PL_HPAddInfoOverdueInterest { get; set; } = "OVERDUE INTEREST";
         public static bool PL_HistoryOn { get; set; }
         public static string PL_HomeCurrencyCode { get; set; } = string.Empty;
         public static string PL_HomeCurrencyName { get; set; } = string.Empty;

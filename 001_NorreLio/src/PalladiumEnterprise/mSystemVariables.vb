@@ -139,7 +139,7 @@ Namespace NorreLio.PalladiumEnterprise
         Friend PL_PostalMandatory As Boolean
         Friend PL_BusinessNoMandatory As Boolean
         Friend PL_CityProvMandatory As Boolean
-        Friend PL_HPAddInfoOverdueInterest As String = ""
+        Friend PL_HPAddInfoOverdueInterest As String = "OVERDUE INTEREST"
 
 #End Region
 

@@ -92,5 +92,53 @@ Namespace Forms
             Assert.Equal({"Blue Bay Traders|1.70"}, Rows(strCompany, "SELECT strCustName, decSubTotal FROM tblInvoiceDoc WHERE strInvDocID = '" & strInvoice & "'"))
         End Sub
 
+        ''' <summary>
+        ''' After the start on the sample company: Blue Bay's invoice of 1 June on its 30 Days terms
+        ''' falls due on 1 July; billed hire-purchase overdue interest on 15 August (HP ticked), the
+        ''' interest invoice falls due on its own date though the customer's terms are 30 days.
+        ''' </summary>
+        <Fact>
+        Public Sub InvoiceFallsDueByItsTermsAndAnHPOverdueInterestInvoiceOnItsDate()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Using main As frmMain = Start.StartSession.Start(server, strCompany)
+                DialogPlay.Play(Sub() Start.StartSession.DoubleClick(Start.StartSession.OpenPanel(main, "frmMain_AR"), "Sales"), Function(dlg) False)
+                Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                    frm.txtCustNumber.Text = "Blue Bay Traders"
+                    frm.SetCustomer(False)
+                    frm.dtpDocDate.Value = #6/1/2026#
+                    SalesTests.Edit(frm.flxSales, 1, 1, "WIDGET")
+                    SalesTests.Edit(frm.flxSales, 1, 4, "3")
+                    SalesTests.Edit(frm.flxSales, 1, 8, "20")
+                    SalesTests.Edit(frm.flxSales, 1, 11, "S")
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                        Function(dlg)
+                            ' Yes to the date being more than 7 days before the session's and to the delivery day.
+                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                            dlg.DialogResult = DialogResult.Yes
+                            Return True
+                        End Function)
+                End Using
+                ' What the HP run reads and the sample company lacks: Blue Bay on hire purchase
+                ' (its 30 Days terms marked HP) with a plan on the invoice at 2 % penalty interest.
+                Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblTerms SET bitIsHP = 1 WHERE strTerm = '30 Days'; UPDATE tblCustomers SET strTerm = '30 Days' WHERE strCustName = 'Blue Bay Traders'; " &
+                                                                                "INSERT INTO tblPaymentPlan (strInvDocId, Total, Deposit, InstallmentPeriod, InstallmentAmount, FirstInstallmentDate, LastInstallment, bitPmntContractAlive, decPenaltyInterestRate) VALUES ('IN-000000001', 69, 0, 3, 23, '2026-07-01', 23, 1, 2)", cn)
+                    cn.Open()
+                    cmd.ExecuteNonQuery()
+                End Using
+                Using frm As New frmSalesInterest
+                    frm.Show()
+                    frm.chkIsHP.Checked = True
+                    frm.dtpRunDate.Value = #8/15/2026#
+                    Dim item As ListViewItem = frm.lvwCustomers.Items.Cast(Of ListViewItem)().Single()
+                    item.Checked = True
+                    frm.txtServiceItem.Text = "INSTALL"
+                    frm.txtTaxCode.Text = "E"
+                    DialogPlay.Play(Sub() frm.cmdRun.PerformClick(), Function(dlg) False)
+                    Assert.True(item.ImageIndex = 1, item.SubItems(4).Text)
+                End Using
+            End Using
+            Assert.Equal({"IN-000000001|30 Days|2026-06-01|2026-07-01", "IN-000000002|30 Days|2026-08-15|2026-08-15"}, Rows(strCompany, "SELECT T.strInvDocID, I.strTerm, T.dteJournalDate, T.dteDueDate FROM tblCustTrans T INNER JOIN tblInvoiceDoc I ON I.strInvDocID = T.strInvDocID ORDER BY T.strInvDocID"))
+        End Sub
+
     End Class
 End Namespace
