@@ -6,6 +6,8 @@ Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports System.Drawing
 Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Microsoft.VisualBasic.ApplicationServices
@@ -110,6 +112,34 @@ Namespace Programs
             Assert.Equal(2, Count(strCompany, "SELECT COUNT(*) FROM tblUtilityPervInventory"))
             Assert.Equal(2, Count(strCompany, "SELECT COUNT(*) FROM tblUtilityPervOpenItem"))
             Assert.Equal(1, Count(strCompany, "SELECT COUNT(*) FROM tblUtilitySetupConnection WHERE strName = 'PastelTest' AND strType = 'ODBC' AND bitEvo = 0"))
+        End Sub
+
+        ''' <summary>
+        ''' Started from 001's output folder as the Control Panel's Data Importer Utility starts it (with
+        ''' MONO_PATH naming that folder, as the README starts 001), its form comes up: its Load connects
+        ''' to the server in the switches, here a listener.
+        ''' </summary>
+        <Fact>
+        Public Sub ImporterStartsFromTheMainProgramsFolder()
+            Dim strFolder As String = Path.GetDirectoryName(FindRepoFile("001_NorreLio/src/bin/Debug/net48/Palladium Enterprise.exe"))
+            ' Its binding redirects name the libraries beside it (the .NET Framework binds versions strictly).
+            For Each xAssembly In XDocument.Load(Path.Combine(strFolder, "PalladiumDataImporterPremium.exe.config")).Descendants("{urn:schemas-microsoft-com:asm.v1}dependentAssembly")
+                Assert.Equal(xAssembly.Elements().Last().Attribute("newVersion").Value,
+                             AssemblyName.GetAssemblyName(Path.Combine(strFolder, xAssembly.Elements().First().Attribute("name").Value & ".dll")).Version.ToString())
+            Next
+            Dim listener As New TcpListener(IPAddress.Loopback, 0)
+            listener.Start()
+            Dim psi As New ProcessStartInfo(strFolder & "\PalladiumDataImporterPremium.exe", "/database=paldbSample /serverlocation=127.0.0.1 /portstring=," &
+                                            CType(listener.LocalEndpoint, IPEndPoint).Port & " /userid=sa /password=x /companyname=Import<<>>Test") With {.UseShellExecute = False}
+            psi.EnvironmentVariables("MONO_PATH") = strFolder
+            Using prc As Process = Process.Start(psi)
+                Try
+                    Assert.True(listener.AcceptTcpClientAsync().Wait(TimeSpan.FromSeconds(60)), "The importer's form did not come up.")
+                Finally
+                    If Not prc.HasExited Then prc.Kill()
+                    listener.Stop()
+                End Try
+            End Using
         End Sub
 
         <Fact>
