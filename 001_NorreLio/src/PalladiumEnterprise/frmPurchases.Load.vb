@@ -108,6 +108,41 @@ Partial Friend Class frmPurchases
     End Sub
 
     ''' <summary>
+    ''' The delivery location (cboDelLocations), which no handler started, fills the ship-to address
+    ''' as the bulk request for quotation's does: index 0 is the company's own address from
+    ''' tblCompany, every other entry the named location from tblCompanyLoc.
+    ''' </summary>
+    Private Sub cboDelLocations_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboDelLocations.SelectedIndexChanged
+        If cboDelLocations.SelectedIndex = -1 Then Exit Sub
+        Try
+            If cn.State <> ConnectionState.Open Then cn.Open()
+            Dim cmd As New SqlCommand(If(cboDelLocations.SelectedIndex = 0, "SELECT strName, strStreet1, strStreet2, strCity, strProvince, strPostal, strCountry FROM tblCompany",
+                                      "SELECT strLocName, strStreet1, strStreet2, strCity, strProvince, strPostal, strCountry FROM tblCompanyLoc WHERE strLocName = @SQLocName"), cn)
+            cmd.Parameters.AddWithValue("@SQLocName", cboDelLocations.Text)
+            Dim strMyTemp As String = ""
+            Using dr As SqlDataReader = cmd.ExecuteReader
+                While dr.Read
+                    If Len(CStr(dr(0))) > 0 Then strMyTemp = CStr(dr(0)) & vbNewLine
+                    If Len(CStr(dr(1))) > 0 Then strMyTemp = strMyTemp & CStr(dr(1)) & vbNewLine
+                    If Len(CStr(dr(2))) > 0 Then strMyTemp = strMyTemp & CStr(dr(2)) & vbNewLine
+                    If Len(CStr(dr(3))) > 0 Then strMyTemp = strMyTemp & CStr(dr(3)) & "  "
+                    If Len(CStr(dr(4))) > 0 Then strMyTemp = strMyTemp & CStr(dr(4)) & "  "
+                    If Len(CStr(dr(5))) > 0 Then strMyTemp = strMyTemp & CStr(dr(5))
+                    If Len(CStr(dr(6))) > 0 Then strMyTemp = strMyTemp & vbNewLine & CStr(dr(6))
+                End While
+            End Using
+            txtShipTo.Text = strMyTemp
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The vendor button (cmdVendLookup), which no handler started: the vendor picked in the
     ''' vendor picker becomes the document's vendor, its settings are read (terms, department,
     ''' currency, tax code, discount, tender) and the document opens for entry (status, ship-to,

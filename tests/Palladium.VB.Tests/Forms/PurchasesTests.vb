@@ -47,10 +47,10 @@ Namespace Forms
             mSysVariables.dteMaximumAllowed = #12/31/2026#
         End Sub
 
-        ''' <summary>The vendor button's picker, its first vendor (the sample's Acme Supplies) taken once the list has settled.</summary>
-        Friend Shared Sub PickAcme(ByVal po As frmPurchases)
+        ''' <summary>The vendor button's picker (purchases' or payments'), its first vendor (the sample's Acme Supplies) taken once the list has settled.</summary>
+        Friend Shared Sub PickAcme(ByVal po As Form)
             Dim intQuietTicks As Integer
-            DialogPlay.Play(Sub() po.cmdVendLookup.PerformClick(),
+            DialogPlay.Play(Sub() CType(po.Controls.Find("cmdVendLookup", True)(0), Button).PerformClick(),
                 Function(dlg)
                     Dim picker = TryCast(dlg, frmVendorPickerNew)
                     If picker Is Nothing Then Return False
@@ -62,7 +62,7 @@ Namespace Forms
                     picker.OK_Button.PerformClick()
                     Return True
                 End Function)
-            Assert.Equal("Acme Supplies", po.txtVendNumber.Text)
+            Assert.Equal("Acme Supplies", po.Controls.Find("txtVendNumber", True)(0).Text)
         End Sub
 
         ''' <summary>An order for five widgets recorded, then converted to its posted supplier invoice; the company.</summary>
@@ -295,23 +295,32 @@ Namespace Forms
             Assert.Equal("15.0000|5.0000", Scalar(strCompany, "SELECT CAST(SUM(X.decOnHand) AS varchar) + '|' + (SELECT CAST(SUM(decQty) AS varchar) FROM tblInvoiceDocPDTBin) FROM tblInvExt X WHERE X.strPartNumber = 'WIDGET'"))
         End Sub
 
+        ''' <summary>
+        ''' The AP panel's Purchases item: Acme Supplies, two widgets at 12.50, the vendor's invoice number,
+        ''' Record (PI-000000001); the delivery location and ship-to the new invoice showed.
+        ''' </summary>
+        Friend Shared Function RecordAcmeInvoice(ByVal main As frmMain) As String
+            Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AP")
+            DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Purchases"), Function(dlg) False)
+            Using pi As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
+                Dim strShipTo As String = pi.cboDelLocations.Text & "|" & pi.txtShipTo.Text
+                PickAcme(pi)
+                DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
+                DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 4, "2"), Function(dlg) False)
+                DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 10, "12.50"), Function(dlg) False)
+                pi.txtVendInvNo.Text = "ACME-1"
+                DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
+                Assert.Equal("PI-000000001", pi.txtDocNumber.Text)
+                Return strShipTo
+            End Using
+        End Function
+
         <Fact>
         Public Sub InvoiceIsRecordedOnTheSampleCompanyAsInstalled()
-            ' Acme Supplies buys on account (its default tender); the ship-to is typed.
+            ' Acme Supplies buys on account (its default tender); the ship-to is the company's own address, the delivery location's default.
             Dim strCompany As String = server.CreateSampleCompany()
             Using main As frmMain = StartSession.Start(server, strCompany)
-                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AP")
-                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Purchases"), Function(dlg) False)
-                Using pi As frmPurchases = Application.OpenForms.OfType(Of frmPurchases)().Single()
-                    PickAcme(pi)
-                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 1, "WIDGET"), Function(dlg) False)
-                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 4, "2"), Function(dlg) False)
-                    DialogPlay.Play(Sub() Edit(pi.flxPurchases, 1, 10, "12.50"), Function(dlg) False)
-                    pi.txtVendInvNo.Text = "ACME-1"
-                    pi.txtShipTo.Text = "Main store"
-                    DialogPlay.Play(Sub() pi.btnRecord.PerformClick(), Function(dlg) False)
-                    Assert.Equal("PI-000000001", pi.txtDocNumber.Text)
-                End Using
+                Assert.Equal("<< Default >>|Sample Company" & vbCrLf & "1 Main Road" & vbCrLf & "Cape Town  Western Cape  8001" & vbCrLf & "South Africa", RecordAcmeInvoice(main))
             End Using
             ' 2 × 12.50 + 15 % owed to Acme; stock in to the sample's ten; the journal balanced.
             Assert.Equal("12.0000|28.75", Scalar(strCompany, "SELECT CAST(SUM(decOnHand) AS varchar) + '|' + (SELECT CAST(CAST(decBalDue AS decimal(19,2)) AS varchar) FROM tblVendors WHERE strVendName = 'Acme Supplies') FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
