@@ -346,15 +346,16 @@ Partial Friend Class frmPurchases
             cmdJournal.Parameters.AddWithValue("@SQDocNumber", strDocNumber)
             cmdJournal.ExecuteNonQuery()
 
-            ' The vendor's open item, and its balance due moved by the document's total.
+            ' The vendor's open item with its first movement (tblVendTransDT, what Payments sums as owing), and its balance due moved by the document's total.
             Dim lngVendTrID As Long = CLng(New SqlCommand("SELECT ISNULL(MAX(lngVendTrID),0) + 1 FROM tblVendTrans", cn, trn).ExecuteScalar())
-            Dim cmdVendTrans As New SqlCommand("INSERT INTO tblVendTrans (lngVendTrID, strVendName, dteSystemDate, dteJournalDate, strUserName, strInvPDocID, strPoNumber, intTransType, decInvAmount, decInvAmountF, strCurrency, bitIsForeign, decExchange, bitDocReRated, decReRateCumltveValue, bitSettled, decDiscAvail, decDiscAvailF, dteDueDate) VALUES (@SQID, @SQVend, GETDATE(), @SQDate, @SQUser, @SQDocNumber, @SQOrder, @SQType, @SQAmount, @SQAmountF, @SQCurrency, @SQForeign, @SQExchange, 0, 0, 0, 0, 0, @SQDate)", cn, trn)
+            Dim cmdVendTrans As New SqlCommand("INSERT INTO tblVendTrans (lngVendTrID, strVendName, dteSystemDate, dteJournalDate, strUserName, strInvPDocID, strInvDepNumber, strPoNumber, intTransType, decInvAmount, decInvAmountF, strCurrency, bitIsForeign, decExchange, bitDocReRated, decReRateCumltveValue, bitSettled, decDiscAvail, decDiscAvailF, dteDiscExpires, dteDueDate) VALUES (@SQID, @SQVend, GETDATE(), @SQDate, @SQUser, @SQDocNumber, @SQVendInvNo, @SQOrder, @SQType, @SQAmount, @SQAmountF, @SQCurrency, @SQForeign, @SQExchange, 0, 0, 0, 0, 0, @SQDate, @SQDate); INSERT INTO tblVendTransDT (dteJournalDate, lngVendTrID, lngVendPayID, decAmount, intTransType, decAmtOwingAtTime, bitReversed, decAmountF, decAmtOwingAtTimeF, bitIsForeign) VALUES (@SQDate, @SQID, NULL, @SQAmount, @SQDTType, @SQAmount, 0, @SQAmountF, @SQAmountF, @SQForeign)", cn, trn)
             With cmdVendTrans.Parameters
                 .AddWithValue("@SQID", lngVendTrID)
                 .AddWithValue("@SQVend", txtVendNumber.Text)
                 .AddWithValue("@SQDate", dtpDocDate.Value.Date)
                 .AddWithValue("@SQUser", mSystemVariables.PL_oCurrentUser.UserName)
                 .AddWithValue("@SQDocNumber", strDocNumber)
+                .AddWithValue("@SQVendInvNo", txtVendInvNo.Text)
                 .AddWithValue("@SQOrder", OrderNumber)
                 .AddWithValue("@SQType", If(blnReturn, CInt(mEnums.PL_VendTransType.Credit), CInt(mEnums.PL_VendTransType.tlcVendTrInvoice)))
                 .AddWithValue("@SQAmount", decSign * Math.Abs(decHomeTotal))
@@ -362,6 +363,7 @@ Partial Friend Class frmPurchases
                 .AddWithValue("@SQCurrency", If(IsForeignDocument(), strVendCurrencyCode, PL_HomeCurrencyCode))
                 .AddWithValue("@SQForeign", IsForeignDocument())
                 .AddWithValue("@SQExchange", If(IsForeignDocument(), nudExchange.Value, 1D))
+                .AddWithValue("@SQDTType", CInt(mEnums.PL_VendTransDTType.Invoice))
             End With
             cmdVendTrans.ExecuteNonQuery()
             Dim cmdBalance As New SqlCommand("UPDATE tblVendors SET decBalDue = ISNULL(decBalDue, 0) + @SQAmount, decBalDueF = ISNULL(decBalDueF, 0) + @SQAmountF WHERE strVendName = @SQVend", cn, trn)

@@ -210,6 +210,26 @@ Namespace Forms
             Assert.Equal({"1|True", "2|False"}, Rows(strCompany, "SELECT lngVendTrID, bitSettled FROM tblVendTrans ORDER BY lngVendTrID"))
         End Sub
 
+        <Fact>
+        Public Sub PurchaseInvoiceRecordedOnTheSampleCompanyIsListedAndPaidInFull()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Using main As frmMain = Start.StartSession.Start(server, strCompany)
+                PurchasesTests.RecordAcmeInvoice(main)
+                ' The AP panel's Payments item; Acme Supplies through the vendor picker, its invoice paid in full.
+                Dim panel As Form = Start.StartSession.OpenPanel(main, "frmMain_AP")
+                DialogPlay.Play(Sub() Start.StartSession.DoubleClick(panel, "Payments"), Function(dlg) False)
+                Using frm As frmPayments = Application.OpenForms.OfType(Of frmPayments)().Single()
+                    PurchasesTests.PickAcme(frm)
+                    Assert.Equal("ACME-1|PI-000000001|28.75", CStr(frm.flxPayments(1, 0)) & "|" & CStr(frm.flxPayments(1, 1)) & "|" & CDec(frm.flxPayments(1, 7)).ToString("0.00"))
+                    frm.nudPayAmt.Value = 28.75D
+                    Edit(frm.flxPayments, 1, 11, "28.75")
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(), Function(dlg) False)
+                    Assert.Equal("PY-000000001", frm.txtSourceDoc.Text)
+                End Using
+            End Using
+            Assert.Equal({"0.00|True"}, Rows(strCompany, "SELECT V.decBalDue, T.bitSettled FROM tblVendors V INNER JOIN tblVendTrans T ON T.strVendName = V.strVendName WHERE V.strVendName = 'Acme Supplies'"))
+        End Sub
+
     End Class
 
 End Namespace
