@@ -121,46 +121,20 @@ Namespace Forms
 
         ''' <summary>
         ''' After the start on the sample company: Blue Bay Traders' invoice recorded through the AR
-        ''' panel's Sales item (2 hours of installation at 450.00, standard rate: 1,035.00), then the
+        ''' panel's Sales item (SalesTests.RecordInstallationInvoice: 1,035.00), then the
         ''' panel's Receipts and its customer button. The picker (with the receipts' national-account
         ''' check) lists Blue Bay Traders, and the receipt taken for it settles the invoice.
         ''' </summary>
         <Fact>
         Public Sub CustomerButtonPicksBlueBayAndItsReceiptSettlesTheInvoiceAfterTheStart()
             Dim strCompany As String = server.CreateSampleCompany()
-            Dim lstListed As New List(Of String), intTicks As Integer
+            Dim lstListed As List(Of String) = Nothing
             Using main As frmMain = StartSession.Start(server, strCompany)
                 Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
-                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
-                Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
-                    frm.txtCustNumber.Text = "Blue Bay Traders"
-                    frm.SetCustomer(False)
-                    Edit(frm.flxSales, 1, 1, "INSTALL")
-                    Edit(frm.flxSales, 1, 4, "2")
-                    Edit(frm.flxSales, 1, 8, "450")
-                    Edit(frm.flxSales, 1, 11, "S")
-                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
-                        Function(dlg)
-                            ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
-                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
-                            dlg.DialogResult = DialogResult.Yes
-                            Return True
-                        End Function)
-                End Using
+                SalesTests.RecordInstallationInvoice(panel)
                 DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Receipts"), Function(dlg) False)
                 Using frm As frmReceipts = Application.OpenForms.OfType(Of frmReceipts)().Single()
-                    DialogPlay.Play(Sub() frm.cmdCustLookup.PerformClick(),
-                        Function(dlg)
-                            Dim picker As frmCustomerPickerNew = TryCast(dlg, frmCustomerPickerNew)
-                            If picker Is Nothing Then Return False
-                            intTicks += 1
-                            If intTicks < 3 Then Return True
-                            Dim view = CType(GetType(frmCustomerPickerNew).GetProperty("_pickercontrol", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(picker), Global.Palladium.Controls.CustWinPickerControl).thisView
-                            lstListed.AddRange(Enumerable.Range(0, view.RowCount).Select(Function(i) CStr(view.GetRowCellValue(i, "strCustName"))))
-                            view.FocusedRowHandle = lstListed.IndexOf("Blue Bay Traders")
-                            picker.OK_Button.PerformClick()
-                            Return True
-                        End Function)
+                    lstListed = SalesTests.PickCustomer(frm.cmdCustLookup, "Blue Bay Traders")
                     Assert.Contains("Blue Bay Traders", lstListed)
                     frm.nudReceiptAmt.Value = 1035
                     Edit(frm.flxReceipts, 1, 12, "1035")

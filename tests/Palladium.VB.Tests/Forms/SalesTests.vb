@@ -33,6 +33,27 @@ Namespace Forms
             End Using
         End Function
 
+        ''' <summary>
+        ''' Presses a form's customer button and, once the customer picker lists its customers, picks
+        ''' that one and presses OK. Returns the customers the picker listed.
+        ''' </summary>
+        Friend Shared Function PickCustomer(ByVal btnCustomer As Button, ByVal strCustomer As String) As List(Of String)
+            Dim lstListed As New List(Of String)
+            DialogPlay.Play(Sub() btnCustomer.PerformClick(),
+                Function(dlg)
+                    Dim picker As frmCustomerPickerNew = TryCast(dlg, frmCustomerPickerNew)
+                    If picker Is Nothing Then Return False
+                    Dim control = CType(GetType(frmCustomerPickerNew).GetProperty("_pickercontrol", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(picker), Global.Palladium.Controls.CustWinPickerControl)
+                    ' The picker loads its customers on a thread of its own.
+                    If control Is Nothing OrElse control.thisView Is Nothing OrElse control.thisView.RowCount = 0 Then Return True
+                    lstListed.AddRange(Enumerable.Range(0, control.thisView.RowCount).Select(Function(i) CStr(control.thisView.GetRowCellValue(i, "strCustName"))))
+                    control.thisView.FocusedRowHandle = lstListed.IndexOf(strCustomer)
+                    picker.OK_Button.PerformClick()
+                    Return True
+                End Function)
+            Return lstListed
+        End Function
+
         ''' <summary>The sample company (ten widgets in its main store, the on-account tender); the session as the invoice tests run it.</summary>
         Friend Shared Function StockedCompany(ByVal server As SqlServerFixture, ParamArray strExtraSql() As String) As String
             Dim strCompany As String = AccountsTests.CreateSampleCompany(server, strExtraSql)
@@ -80,37 +101,45 @@ Namespace Forms
         End Sub
 
         ''' <summary>
-        ''' An invoice on the sample company as the program installs it, signed in through the start:
-        ''' the AR panel's Sales item, Blue Bay Traders, two hours of installation at 450.00 taxed at
-        ''' the standard rate, Record. The line is sold from Administrator's default store and the
-        ''' invoice goes on the customer's account (receipts on invoices are off).
+        ''' The AR panel's Sales item after the start: Blue Bay Traders picked through the customer
+        ''' button, two hours of installation at 450.00 taxed at the standard rate, Record. Returns the
+        ''' invoice's number; lstListed gets the customers the picker listed, strLine the line's store
+        ''' and the payment method.
+        ''' </summary>
+        Friend Shared Function RecordInstallationInvoice(ByVal panel As Form, Optional ByRef lstListed As List(Of String) = Nothing, Optional ByRef strLine As String = Nothing) As String
+            DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+            Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                lstListed = PickCustomer(frm.cmdCustLookup, "Blue Bay Traders")
+                Edit(frm.flxSales, 1, 1, "INSTALL")
+                Edit(frm.flxSales, 1, 4, "2")
+                Edit(frm.flxSales, 1, 8, "450")
+                Edit(frm.flxSales, 1, 11, "S")
+                strLine = CStr(frm.flxSales(1, 3)) & "|" & frm.cboPayment.Text
+                DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
+                    Function(dlg)
+                        ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                        If dlg.GetType().Name <> "MessageBoxForm" Then Return False
+                        dlg.DialogResult = DialogResult.Yes
+                        Return True
+                    End Function)
+                Return frm.txtDocNumber.Text
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' An invoice on the sample company as the program installs it, signed in through the start
+        ''' (RecordInstallationInvoice): the picker lists both customers of the company as installed;
+        ''' the line is sold from Administrator's default store and the invoice goes on the
+        ''' customer's account (receipts on invoices are off).
         ''' </summary>
         <Fact>
         Public Sub InvoiceIsRecordedOnTheSampleCompanyAsInstalled()
             Dim strCompany As String = server.CreateSampleCompany()
-            Dim strInvoice As String = Nothing, strLine As String = Nothing
+            Dim strInvoice As String = Nothing, strLine As String = Nothing, lstListed As List(Of String) = Nothing
             Using main As frmMain = StartSession.Start(server, strCompany)
-                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
-                DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
-                Using frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
-                    ' What the customer picker's OK leads to, then the line typed.
-                    frm.txtCustNumber.Text = "Blue Bay Traders"
-                    frm.SetCustomer(False)
-                    Edit(frm.flxSales, 1, 1, "INSTALL")
-                    Edit(frm.flxSales, 1, 4, "2")
-                    Edit(frm.flxSales, 1, 8, "450")
-                    Edit(frm.flxSales, 1, 11, "S")
-                    strLine = CStr(frm.flxSales(1, 3)) & "|" & frm.cboPayment.Text
-                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(),
-                        Function(dlg)
-                            ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
-                            If dlg.GetType().Name <> "MessageBoxForm" Then Return False
-                            dlg.DialogResult = DialogResult.Yes
-                            Return True
-                        End Function)
-                    strInvoice = frm.txtDocNumber.Text
-                End Using
+                strInvoice = RecordInstallationInvoice(StartSession.OpenPanel(main, "frmMain_AR"), lstListed, strLine)
             End Using
+            Assert.Equal({"Blue Bay Traders", "Cash Customer"}, lstListed.OrderBy(Function(c) c))
             Assert.Equal("MAIN|On Account", strLine)
             Assert.Equal("IN-000000001", strInvoice)
             ' 2 × 450.00 + 15 % on Blue Bay's account: receivable debited, sales and VAT credited.

@@ -1272,7 +1272,7 @@ CREATE TABLE [dbo].[tblCustomers] (
     [decCreditLimit] decimal(19,4) NULL DEFAULT 0,
     [bitCreditHold] bit NULL DEFAULT 0,
     [bitInactive] bit NULL DEFAULT 0,
-    [dteUpdated] datetime NULL,
+    [dteUpdated] datetime NULL DEFAULT GETDATE(),
     [strContact] nvarchar(100) NULL,
     [strField1] nvarchar(100) NULL,
     [strField2] nvarchar(100) NULL,
