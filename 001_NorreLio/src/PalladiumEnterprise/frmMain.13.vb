@@ -204,8 +204,8 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Loads the company's financial year from tblCompany on cn, as clGLEntry.CheckFinancialYears
-    ''' reads it, and sets the session date as the year end sets it: today when it lies between the
+    ''' Loads the company's name and financial year from tblCompany on cn, as clGLEntry.CheckFinancialYears
+    ''' reads the year, and sets the session date as the year end sets it: today when it lies between the
     ''' earliest allowed date and the year end, the earliest allowed date when today is before it,
     ''' else the year end. With no row the held dates stay. A closed cn is opened and closed again.
     ''' </summary>
@@ -213,13 +213,14 @@ Partial Public Class frmMain
         Dim blnOpened As Boolean = cn.State <> ConnectionState.Open
         If blnOpened Then cn.Open()
         Try
-            Using dr As SqlDataReader = New SqlCommand("SELECT dteEarliestTran, dteYearEnds, dteYearStarts, dteLYStarted, dteLYEnded FROM tblCompany", cn).ExecuteReader()
+            Using dr As SqlDataReader = New SqlCommand("SELECT dteEarliestTran, dteYearEnds, dteYearStarts, dteLYStarted, dteLYEnded, strName FROM tblCompany", cn).ExecuteReader()
                 If Not dr.Read() Then Exit Sub
                 mSysVariables.dteEarliestAllowed = CDate(dr(0))
                 mSysVariables.dteCurrentYearEnds = CDate(dr(1))
                 mSysVariables.dteCurrentYearBegan = CDate(dr(2))
                 mSysVariables.dteLYStarted = CDate(dr(3))
                 mSysVariables.dteLYEnded = CDate(dr(4))
+                mSysVariables.PL_CurrentCompanyName = dr(5).ToString()
             End Using
             If Date.Today < mSysVariables.dteEarliestAllowed.Date Then
                 mSysVariables.dteSessionDate = mSysVariables.dteEarliestAllowed

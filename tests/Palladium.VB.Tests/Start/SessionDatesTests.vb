@@ -1,10 +1,11 @@
-' The start loads the session's dates from the company (frmMain.LoadSessionDates, called by
-' SwitchComapny): the financial year as tblCompany holds it and the session date, today while the
+' The start loads the session's dates and the company's name from the company
+' (frmMain.LoadSessionDates, called by SwitchComapny): the financial year as tblCompany holds it and the session date, today while the
 ' year holds it, else the year end.
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
 Imports Palladium.VB.Tests.Forms
+Imports Palladium.VB.Tests.Reports
 Imports Palladium.VB.Tests.Settings
 Imports Xunit
 
@@ -54,6 +55,17 @@ Namespace Start
                 "UPDATE tblCompany SET dteYearStarts = '2024-03-01', dteYearEnds = '2025-02-28', dteLYStarted = '2023-03-01', dteLYEnded = '2024-02-29', dteEarliestTran = '2024-03-01'")
             Using main As frmMain = StartSession.Start(server, strCompany)
                 Assert.Equal({#3/1/2024#, #2/28/2025#, #2/28/2025#}, {mSysVariables.dteCurrentYearBegan, mSysVariables.dteSessionDate, mSysVariables.dteMaximumAllowed})
+            End Using
+        End Sub
+
+        ''' <summary>The start loads the company's name: the status bar and the Trial Balance's heading show it.</summary>
+        <Fact>
+        Public Sub StartLoadsTheCompanysNameForTheStatusBarAndReportHeadings()
+            Using main As frmMain = StartSession.Start(server, server.CreateSampleCompany())
+                Assert.Equal("Sample Company", main.tslCoName.Text)
+                Using frm = ReceivablesPayablesReportsTests.OpenReport(Of frmRptTrialBal, frmRptTrialBalSetup)(StartSession.OpenPanel(main, "frmMain_Ledger"), "Trial Balance", Sub(setup) setup.dtpAsAt.Value = Date.Today)
+                    Assert.Equal("Sample Company", ReportSetupRun.Field(Of arTrialBal)(frm, "aReport").CoName.Value)
+                End Using
             End Using
         End Sub
 
