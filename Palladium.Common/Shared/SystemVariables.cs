@@ -443,93 +443,93 @@ namespace Palladium.Common.Shared
         public const string OverdueInvoicesBlockedConfirmation = "The {0} has overdue invoices and is blocked.";
         public const string OverdueInvoicesConfirmation = "The customer has overdue invoices. Do you want to continue?";
         public const string OverwriteEntryMessage = "Overwrite entry.";
-        public static int PL_APCreateReturn { get; set; }
-        public static int PL_ARCreateReturn { get; set; }
-        public static string PL_AssetLocationLabel1 { get; set; } = "Building";
-        public static string PL_AssetLocationLabel2 { get; set; } = "Floor";
-        public static string PL_AssetLocationLabel3 { get; set; } = "Room";
-        public static bool PL_AutoApplyCreditNotes { get; set; }
-        public static bool PL_AutoIssuePT { get; set; }
-        public static bool PL_AutoPrintPT { get; set; }
-        public static bool PL_BinAllow { get; set; }
-        public static bool PL_BusinessNoMandatory { get; set; }
-        public static bool PL_CityProvMandatory { get; set; }
-        public static bool PL_CompoundedInterest { get; set; }
+        public static int PL_APCreateReturn;
+        public static int PL_ARCreateReturn;
+        public static string PL_AssetLocationLabel1 = "Building";
+        public static string PL_AssetLocationLabel2 = "Floor";
+        public static string PL_AssetLocationLabel3 = "Room";
+        public static bool PL_AutoApplyCreditNotes;
+        public static bool PL_AutoIssuePT;
+        public static bool PL_AutoPrintPT;
+        public static bool PL_BinAllow;
+        public static bool PL_BusinessNoMandatory;
+        public static bool PL_CityProvMandatory;
+        public static bool PL_CompoundedInterest;
         public static int PL_CostPriceDecim { get; set; } = 2;
-        public static string PL_CountryTelCode { get; set; } = string.Empty;
-        public static bool PL_CreditRequestActive { get; set; }
-        public static int PL_CurrencyDecimal { get; set; } = 2;
+        public static string PL_CountryTelCode = string.Empty;
+        public static bool PL_CreditRequestActive;
+        public static int PL_CurrencyDecimal = 2;
         public static string PL_CurrentCompanyName { get; set; } = string.Empty;
         public static string PL_CurrentConnectionString { get; set; } = string.Empty;
-        public static bool PL_DAFromSO { get; set; }
-        public static bool PL_DepartmentsEnabled { get; set; }
+        public static bool PL_DAFromSO;
+        public static bool PL_DepartmentsEnabled;
         public static string PL_EncryptKey { get; set; } = "Palladium.DataKey";
         public static string PL_EncryptKeyAirtime { get; set; } = "Palladium.Airtime.DataKey";
         public static string PL_EncryptKeyCloudhosted { get; set; } = "Palladium.CloudHosted.DataKey";
         public static string PL_EncryptKeyOwnership { get; set; } = "Palladium.Ownership.DataKey";
-        public static string PL_HPAddInfoOverdueInterest { get; set; } = "OVERDUE INTEREST";
-        public static bool PL_HistoryOn { get; set; }
-        public static string PL_HomeCurrencyCode { get; set; } = string.Empty;
-        public static string PL_HomeCurrencyName { get; set; } = string.Empty;
-        public static string PL_HomeCurrencySymbol { get; set; } = string.Empty;
-        public static bool PL_InterestBillingInProgress { get; set; }
-        public static bool PL_InvSortDescription { get; set; }
+        public static string PL_HPAddInfoOverdueInterest = "OVERDUE INTEREST";
+        public static bool PL_HistoryOn;
+        public static string PL_HomeCurrencyCode = string.Empty;
+        public static string PL_HomeCurrencyName = string.Empty;
+        public static string PL_HomeCurrencySymbol = string.Empty;
+        public static bool PL_InterestBillingInProgress;
+        public static bool PL_InvSortDescription;
         public static bool PL_IsCreditNoteApprovalsActivated { get; set; }
-        public static bool PL_IsCustAttchEmailPassword { get; set; }
-        public static bool PL_IsEditing { get; set; }
+        public static bool PL_IsCustAttchEmailPassword;
+        public static bool PL_IsEditing;
         public static bool PL_IsGeneralLedgerJournalApprovalsActivated { get; set; }
-        public static bool PL_IsVendAttchEmailPassword { get; set; }
+        public static bool PL_IsVendAttchEmailPassword;
         public static bool PL_IsZeroWorkshopItemInvoiced { get; set; }
-        public static bool PL_ItemNumConvention { get; set; }
+        public static bool PL_ItemNumConvention;
         public static DateTime PL_LYEnded { get; set; } = DateTime.Today;
         public static bool PL_LaybyFromSO { get; set; }
         public static string PL_LaybyPricelist { get; set; } = string.Empty;
-        public static bool PL_ManStandardCost { get; set; }
-        public static DateTime PL_MaxDate { get; set; } = new DateTime(9998, 12, 31);
-        public static string PL_MessageDisplay { get; set; } = "Do you want to continue?";
-        public static DateTime PL_MinDate { get; set; } = new DateTime(1900, 1, 1);
-        public static bool PL_MulticurrencyEnabled { get; set; }
-        public static string PL_NameBusinessNo { get; set; } = "Reg No.";
-        public static string PL_NameBuyer { get; set; } = "Buyer";
-        public static string PL_NameBuyoutCostEdit { get; set; } = "Buyout Cost Edit";
-        public static string PL_NameCheque { get; set; } = "Cheque";
-        public static string PL_NameCityProv { get; set; } = "City";
-        public static string PL_NameContact { get; set; } = "Contact";
-        public static string PL_NameContact2 { get; set; } = "Contact2";
-        public static string PL_NameCustomer { get; set; } = "Customer";
-        public static string PL_NameDepMethod1 { get; set; } = "Book Value";
-        public static string PL_NameDepMethod2 { get; set; } = "Tax Value";
-        public static string PL_NameDepMethod3 { get; set; } = "Depreciation Method 3";
-        public static string PL_NameDepMethod4 { get; set; } = "Depreciation Method 4";
-        public static string PL_NameDepMethod5 { get; set; } = "Depreciation Method 5";
-        public static string PL_NameOpen { get; set; } = "Open";
-        public static string PL_NamePostal { get; set; } = "Postal";
-        public static string PL_NameRecord { get; set; } = "Record";
-        public static string PL_NameStateProv { get; set; } = "Province";
-        public static string PL_NameUnitCost { get; set; } = "Unit Cost";
-        public static string PL_NameVendInv { get; set; } = "Vend Inv #";
-        public static string PL_NameVendors { get; set; } = "Vendor";
-        public static string PL_NameVoucher { get; set; } = "Voucher";
-        public static bool PL_NonIntegratedStock { get; set; }
+        public static bool PL_ManStandardCost;
+        public static DateTime PL_MaxDate = new DateTime(9998, 12, 31);
+        public static string PL_MessageDisplay = "Do you want to continue?";
+        public static DateTime PL_MinDate = new DateTime(1900, 1, 1);
+        public static bool PL_MulticurrencyEnabled;
+        public static string PL_NameBusinessNo = "Reg No.";
+        public static string PL_NameBuyer = "Buyer";
+        public static string PL_NameBuyoutCostEdit = "Buyout Cost Edit";
+        public static string PL_NameCheque = "Cheque";
+        public static string PL_NameCityProv = "City";
+        public static string PL_NameContact = "Contact";
+        public static string PL_NameContact2 = "Contact2";
+        public static string PL_NameCustomer = "Customer";
+        public static string PL_NameDepMethod1 = "Book Value";
+        public static string PL_NameDepMethod2 = "Tax Value";
+        public static string PL_NameDepMethod3 = "Depreciation Method 3";
+        public static string PL_NameDepMethod4 = "Depreciation Method 4";
+        public static string PL_NameDepMethod5 = "Depreciation Method 5";
+        public static string PL_NameOpen = "Open";
+        public static string PL_NamePostal = "Postal";
+        public static string PL_NameRecord = "Record";
+        public static string PL_NameStateProv = "Province";
+        public static string PL_NameUnitCost = "Unit Cost";
+        public static string PL_NameVendInv = "Vend Inv #";
+        public static string PL_NameVendors = "Vendor";
+        public static string PL_NameVoucher = "Voucher";
+        public static bool PL_NonIntegratedStock;
         public static bool PL_OfflinePOSOnly { get; set; }
-        public static bool PL_POSAIBC { get; set; }
-        public static bool PL_POSDisabled { get; set; }
+        public static bool PL_POSAIBC;
+        public static bool PL_POSDisabled;
         public static int PL_POS_OFFLINE { get; set; }
-        public static string PL_PosPricelist { get; set; } = string.Empty;
-        public static bool PL_PostalMandatory { get; set; }
-        public static string PL_ReportFooter { get; set; } = string.Empty;
-        public static int PL_ReportTimeout { get; set; } = 90;
-        public static string PL_RptGrossProfitLabel { get; set; } = "GROSS PROFIT";
-        public static string PL_RptOperatingProfitLabel { get; set; } = "OPERATING PROFIT";
-        public static string PL_RptProfitLossAfterTaxLabel { get; set; } = "PROFIT AFTER TAX";
-        public static string PL_RptProfitLossBeforeTaxLabel { get; set; } = "PROFIT BEFORE TAX";
-        public static bool PL_SMSDisabled { get; set; }
-        public static string PL_SMSTelCode { get; set; } = string.Empty;
+        public static string PL_PosPricelist = string.Empty;
+        public static bool PL_PostalMandatory;
+        public static string PL_ReportFooter = string.Empty;
+        public static int PL_ReportTimeout = 90;
+        public static string PL_RptGrossProfitLabel = "GROSS PROFIT";
+        public static string PL_RptOperatingProfitLabel = "OPERATING PROFIT";
+        public static string PL_RptProfitLossAfterTaxLabel = "PROFIT AFTER TAX";
+        public static string PL_RptProfitLossBeforeTaxLabel = "PROFIT BEFORE TAX";
+        public static bool PL_SMSDisabled;
+        public static string PL_SMSTelCode = string.Empty;
         public static DateTime PL_SessionDate { get; set; } = DateTime.Today;
-        public static bool PL_StateProvMandatory { get; set; }
-        public static bool PL_UsePosPricelist { get; set; }
-        public static bool PL_VoucherIntegrationDisabled { get; set; }
-        public static int PL_WHOverPicking { get; set; }
+        public static bool PL_StateProvMandatory;
+        public static bool PL_UsePosPricelist;
+        public static bool PL_VoucherIntegrationDisabled;
+        public static int PL_WHOverPicking;
         public const string PODAttachFiles = "POD Files";
         public const string PODAttachFilesHot = "POD Files ({0})";
         public static int POSModuleNo { get; set; } = 8;

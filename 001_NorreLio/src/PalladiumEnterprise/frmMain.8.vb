@@ -772,6 +772,9 @@ Partial Public Class frmMain
         InteropHelper.dtOrderedVendors = Nothing
         InteropHelper.dtBalVendors = Nothing
 
+        ' The WPF views read the opened company's values from SystemVariables (the landing page's
+        ' LoadApplication copies them again where it is made).
+        Global.Palladium.ViewModels.HelperClasses.SetCommonVariables.GetVariablesValue()
         BindWPFTopMenu(frmWPFLandingPage.MachineName)
 
     End Sub

@@ -84,8 +84,6 @@ Namespace Forms
                                     dlg.DialogResult = DialogResult.OK
                                     Return True
                                 End Function)
-                ' The session's home currency, which the landing page (not made under Mono) hands the view models.
-                Global.Palladium.Common.Shared.SystemVariables.PL_HomeCurrencyCode = mSystemVariables.PL_HomeCurrencyCode
                 Dim drawers As New POSDrawersViewModel
                 AddHandler drawers.EventOpenDrawerForm,
                     Sub(blnEdit, strName)
