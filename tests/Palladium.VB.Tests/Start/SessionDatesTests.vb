@@ -1,6 +1,6 @@
 ' The start loads the session's dates and the company's name from the company
-' (frmMain.LoadSessionDates, called by SwitchComapny): the financial year as tblCompany holds it and the session date, today while the
-' year holds it, else the year end.
+' (frmMain.LoadSessionDates, called by SwitchComapny): the financial year as tblCompany holds it
+' and the session date, today while the year holds it, else the year end.
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
 Imports NorreLio.PalladiumEnterprise
