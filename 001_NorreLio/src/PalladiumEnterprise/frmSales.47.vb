@@ -31,7 +31,8 @@ Partial Public Class frmSales
     ''' <summary>
     ''' Validates the form and posts the document for the current TransactionType. Every rejection
     ''' jumps to get_out, and most paths first empty btnRecord.Tag and call JSqlCommand.ClearSQLS so
-    ''' nothing queued is kept. exitDC runs the post-record cleanup; get_out skips it.
+    ''' nothing queued is kept. exitDC runs the post-record cleanup; get_out skips it. Both end at
+    ''' get_out, which gives back the default cursor that frmSales_FormClosing waits for.
     ''' strCurrentDocNumber is only passed on for credit requests (ProcessDocument) and credit notes
     ''' (ProcessInvoice).
     ''' </summary>
@@ -2010,6 +2011,7 @@ exitDC:
         'Check if CRM credentials are set then update the Document details
 
 get_out:
+        Cursor = Cursors.Default
     End Sub
 
 #End Region

@@ -149,6 +149,51 @@ Namespace Forms
         End Sub
 
         ''' <summary>
+        ''' After the start, the invoice window closes once its Record is over: after the invoice is
+        ''' recorded, and after a record that a check refuses (a line without a tax code), where
+        ''' closing asks whether to discard the line. The record's wait cursor ends with it.
+        ''' </summary>
+        <Fact>
+        Public Sub InvoiceWindowClosesAfterItsRecordAndAfterARefusedOne()
+            Dim strCompany As String = server.CreateSampleCompany()
+            Dim lstAsked As New List(Of String), lstInvoices As New List(Of String), lstClosed As New List(Of Boolean)
+            Using main As frmMain = StartSession.Start(server, strCompany)
+                Dim panel As Form = StartSession.OpenPanel(main, "frmMain_AR")
+                For Each strTaxCode As String In {"S", ""}
+                    DialogPlay.Play(Sub() StartSession.DoubleClick(panel, "Sales"), Function(dlg) False)
+                    Dim frm As frmSales = Application.OpenForms.OfType(Of frmSales)().Single()
+                    PickCustomer(frm.cmdCustLookup, "Blue Bay Traders")
+                    Edit(frm.flxSales, 1, 1, "INSTALL")
+                    Edit(frm.flxSales, 1, 4, "2")
+                    Edit(frm.flxSales, 1, 8, "450")
+                    ' The item brings no tax code of its own.
+                    If strTaxCode <> "" Then Edit(frm.flxSales, 1, 11, strTaxCode)
+                    ' Yes to the delivery day's question and to discarding the refused line; the refusal's message closed.
+                    Dim answer As Func(Of Form, Boolean) =
+                        Function(dlg)
+                            If TypeOf dlg Is frmErrorDialog Then
+                                lstAsked.Add(DirectCast(dlg, frmErrorDialog).lblErrorMessage.Text)
+                                DirectCast(dlg, frmErrorDialog).OK_Button.PerformClick()
+                            ElseIf dlg.GetType().Name = "MessageBoxForm" Then
+                                lstAsked.Add(CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)))
+                                dlg.DialogResult = DialogResult.Yes
+                            Else
+                                Return False
+                            End If
+                            Return True
+                        End Function
+                    DialogPlay.Play(Sub() frm.btnRecord.PerformClick(), answer)
+                    lstInvoices.Add(Scalar(strCompany, "SELECT COUNT(*) FROM tblInvoiceDoc"))
+                    DialogPlay.Play(Sub() frm.Close(), answer)
+                    lstClosed.Add(frm.IsDisposed)
+                Next
+            End Using
+            Assert.Equal({"1", "1"}, lstInvoices)
+            Assert.Equal({"Line #1 does not have a tax code.", "Are you sure you want to discard this transaction?"}, lstAsked.Where(Function(strAsked) Not strAsked.StartsWith("This is not a Delivery Day")))
+            Assert.Equal({True, True}, lstClosed)
+        End Sub
+
+        ''' <summary>
         ''' Receipts on invoices and the deposit slip's check of the day's cash sales switched on in
         ''' the company options, after the start: Cash Customer pays a gadget at 45.00 (tax S) in
         ''' Cash, Blue Bay Traders takes three widgets at 20.00 on account. The cash invoice is
