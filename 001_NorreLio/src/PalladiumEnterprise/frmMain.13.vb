@@ -78,7 +78,10 @@ Partial Public Class frmMain
                     If Not SetupSampleDB() Then End
                 End If
             End If
-            cn = New SqlConnection(CompanyConnectionString(acon, "paldb" & strCompany))
+            ' The services (the session list CreateUserSession may make among them) read the company
+            ' being signed into from here until SwitchComapny sets it again.
+            mSysVariables.PL_CurrentConnectionString = CompanyConnectionString(acon, "paldb" & strCompany)
+            cn = New SqlConnection(mSysVariables.PL_CurrentConnectionString)
 
             If Not LogIn() Then End
             CreateUserSession(mSystemVariables.PL_oCurrentUser.UserName)

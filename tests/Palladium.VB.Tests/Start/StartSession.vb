@@ -18,16 +18,18 @@ Namespace Start
 
         ''' <summary>The program's shared session state, which the start sets.</summary>
         Private Shared ReadOnly typSession() As Type = {GetType(mSystemVariables), GetType(mSysVariables),
-            GetType(Global.Palladium.Common.Shared.SystemVariables), GetType(Global.Palladium.ViewModels.HelperClasses.CommonProperties)}
+            GetType(Global.Palladium.Common.Shared.SystemVariables), GetType(Global.Palladium.ViewModels.HelperClasses.CommonProperties),
+            GetType(Global.Palladium.BusinessService.ManageConnectionString)}
 
         ''' <summary>
         ''' Starts the program on the company (a connection string the fixture made): demonstration
         ''' mode at the registration dialog, Administrator with the password admin at the login, and
-        ''' the landing page's error dialogs closed. Returns frmMain with the session the start set;
-        ''' disposing it puts back the session state held before (the tests after it set their own).
+        ''' the landing page's error dialogs closed; answer takes the start's other dialogs. Returns
+        ''' frmMain with the session the start set; disposing it puts back the session state held
+        ''' before (the tests after it set their own).
         ''' The registry keys written for the start are removed afterwards.
         ''' </summary>
-        Friend Shared Function Start(ByVal server As SqlServerFixture, ByVal strCompany As String) As frmMain
+        Friend Shared Function Start(ByVal server As SqlServerFixture, ByVal strCompany As String, Optional ByVal answer As Func(Of Form, Boolean) = Nothing) As frmMain
             Dim csb As New SqlConnectionStringBuilder(strCompany)
             Try
                 Dim oServers As New clServerSet(clServerSet.PalladiumApplication.Palladium)
@@ -47,6 +49,8 @@ Namespace Start
                 Next
                 Dim lstHeld = typSession.SelectMany(Function(t) t.GetFields(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)).
                     Where(Function(f) Not f.IsInitOnly AndAlso Not f.IsLiteral).Select(Function(f) Tuple.Create(f, f.GetValue(Nothing))).ToList()
+                ' As in a new process, the services hold no company connection of their own yet.
+                GetType(Global.Palladium.BusinessService.ManageConnectionString).GetField("_connectionString", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, "")
                 Dim main As New frmMain
                 AddHandler main.Disposed, Sub() lstHeld.ForEach(Sub(held) held.Item1.SetValue(Nothing, held.Item2))
                 DialogPlay.Play(Sub() main.Show(),
@@ -64,7 +68,7 @@ Namespace Start
                             ' The landing page's WPF resources are not in the stand-ins (a
                             ' TypeLoadException), then the start goes on with the page it could not make.
                             DirectCast(dlg, frmErrorDialog).OK_Button.PerformClick()
-                        Else
+                        ElseIf answer Is Nothing OrElse Not answer(dlg) Then
                             Return False
                         End If
                         Return True

@@ -142,6 +142,27 @@ Namespace Start
             End Try
         End Sub
 
+        ''' <summary>
+        ''' A second start on the company the first one signed into: the first run's session row
+        ''' stays (under Mono the landing page that removes it at its close is never made), so
+        ''' CreateUserSession asks whether to end it. At that question the session list, made as its
+        ''' Yes makes it, lists that row from the company being signed into, with no error shown.
+        ''' </summary>
+        <Fact>
+        Public Sub SecondStartListsTheEarlierSessionFromTheCompany()
+            Dim strCompany As String = server.CreateSampleCompany()
+            StartSession.Start(server, strCompany).Dispose()
+            Dim lstListed As List(Of String) = Nothing
+            StartSession.Start(server, strCompany,
+                Function(dlg)
+                    If dlg.GetType().Name <> "MessageBoxForm" OrElse Not CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)).StartsWith("This user session is already active!") Then Return False
+                    lstListed = New Global.Palladium.ViewModels.UserSessionListViewModel(mSystemVariables.cn.ConnectionString).UsersList.Select(Function(u) u.UserName).ToList()
+                    dlg.DialogResult = DialogResult.Yes
+                    Return True
+                End Function).Dispose()
+            Assert.Equal({"Administrator"}, lstListed)
+        End Sub
+
     End Class
 
 End Namespace
