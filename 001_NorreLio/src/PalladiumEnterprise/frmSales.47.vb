@@ -31,8 +31,8 @@ Partial Public Class frmSales
     ''' <summary>
     ''' Validates the form and posts the document for the current TransactionType. Every rejection
     ''' jumps to get_out, and most paths first empty btnRecord.Tag and call JSqlCommand.ClearSQLS so
-    ''' nothing queued is kept. exitDC runs the post-record cleanup; get_out skips it. Both end at
-    ''' get_out, which gives back the default cursor that frmSales_FormClosing waits for.
+    ''' nothing queued is kept. exitDC runs the post-record cleanup and falls through to get_out,
+    ''' which gives back the default cursor that frmSales_FormClosing waits for.
     ''' strCurrentDocNumber is only passed on for credit requests (ProcessDocument) and credit notes
     ''' (ProcessInvoice).
     ''' </summary>
