@@ -52,7 +52,7 @@ Namespace Programs
             End Using
         End Sub
 
-        Private Shared Function FindRepoFile(ByVal strPath As String) As String
+        Friend Shared Function FindRepoFile(ByVal strPath As String) As String
             Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
             Do Until File.Exists(Path.Combine(dir.FullName, strPath))
                 dir = dir.Parent

@@ -247,20 +247,21 @@ Namespace Programs
                     setup.ucRptIncomeSumSet.dtpAsAt.EditValue = #12/31/2024#
                     PressOK(setup.ucRptIncomeSumSet)
                     Dim rows = Gathered(setup.ucRptIncomeSumSet).Where(Function(r) CDec(r(3)) <> 0)
-                    Assert.Equal({"North|40000000 Sales|500", "North|50000000 Rent|50", "South|40000000 Sales|300"}, rows.Select(Function(r) r(0) & "|" & r(2) & "|" & CDec(r(3)).ToString("0")).ToArray())
+                    ' The companies come in frmMCR's list order (by database name, which the fixture numbers).
+                    Assert.Equal({"North|40000000 Sales|500", "North|50000000 Rent|50", "South|40000000 Sales|300"}, rows.Select(Function(r) r(0) & "|" & r(2) & "|" & CDec(r(3)).ToString("0")).OrderBy(Function(x) x).ToArray())
                 End Using
                 Using setup = OpenSetup(Of frmRptGLIncomeDTSet)(frm, frm.lnkIncomeDT)
                     setup.ucRptIncomeDTSet.optCurrentYear.IsChecked = True
                     setup.ucRptIncomeDTSet.dtpAsAt.EditValue = #12/31/2024#
                     PressOK(setup.ucRptIncomeDTSet)
                     Dim rows = Gathered(setup.ucRptIncomeDTSet).Where(Function(r) CDec(r(4)) <> 0)
-                    Assert.Equal({"North|40000000 Sales|6|500", "North|50000000 Rent|6|50", "South|40000000 Sales|6|300"}, rows.Select(Function(r) r(0) & "|" & r(2) & "|" & CDate(r(3)).Month & "|" & CDec(r(4)).ToString("0")).ToArray())
+                    Assert.Equal({"North|40000000 Sales|6|500", "North|50000000 Rent|6|50", "South|40000000 Sales|6|300"}, rows.Select(Function(r) r(0) & "|" & r(2) & "|" & CDate(r(3)).Month & "|" & CDec(r(4)).ToString("0")).OrderBy(Function(x) x).ToArray())
                 End Using
                 Using setup = OpenSetup(Of frmRptGLAgedSet)(frm, frm.lnkSummaryAged)
                     setup.ucRptAgedSet.dtpAsAt.EditValue = #12/31/2024#
                     PressOK(setup.ucRptAgedSet)
                     ' 46 days old at the date: the 31 - 60 days column.
-                    Assert.Equal({"North|ACME|500|0|500|0|0", "South|ACME|300|0|300|0|0"}, Gathered(setup.ucRptAgedSet).Select(Function(r) String.Join("|", r.Select(Function(v) If(TypeOf v Is Decimal, CDec(v).ToString("0"), v)))).ToArray())
+                    Assert.Equal({"North|ACME|500|0|500|0|0", "South|ACME|300|0|300|0|0"}, Gathered(setup.ucRptAgedSet).Select(Function(r) String.Join("|", r.Select(Function(v) If(TypeOf v Is Decimal, CDec(v).ToString("0"), v)))).OrderBy(Function(x) x).ToArray())
                 End Using
             End Using
         End Sub

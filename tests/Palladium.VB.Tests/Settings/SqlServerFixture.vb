@@ -21,7 +21,7 @@ Namespace Settings
         Private Const Password As String = "Palladium#1"
         Private Shared intDatabases As Integer
         Private ReadOnly prcServer As Process
-        Private ReadOnly strDataFolder As String
+        Friend ReadOnly strDataFolder As String
         Public ReadOnly Property Port As Integer
 
         Public Sub New()

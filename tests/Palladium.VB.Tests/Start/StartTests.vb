@@ -3,6 +3,8 @@
 ' evaluation's 250 journal rows on a copy without an install key; the user's session
 ' (CreateUserSession) stops at the licensed seat count.
 Imports System.Data.SqlClient
+Imports System.Diagnostics
+Imports System.IO
 Imports System.Threading
 Imports System.Windows.Forms
 Imports Microsoft.Win32
@@ -161,6 +163,38 @@ Namespace Start
                     Return True
                 End Function).Dispose()
             Assert.Equal({"Administrator"}, lstListed)
+        End Sub
+
+        ''' <summary>
+        ''' The README's step to start again on the same data, run as written (at home a paldata
+        ''' folder whose paldbSample.sqlite is the company's file the stand-in made), removes the
+        ''' session row the first start left, so the next start signs in without asking about it.
+        ''' </summary>
+        <Fact>
+        Public Sub ReadmeStepToStartAgainRemovesTheEarlierSession()
+            Dim strCompany As String = server.CreateSampleCompany()
+            StartSession.Start(server, strCompany).Dispose()
+            Dim strHome As String = Path.Combine(Path.GetTempPath(), "home-" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(Path.Combine(strHome, "paldata"))
+            Process.Start("ln", "-s """ & Path.Combine(server.strDataFolder, New SqlConnectionStringBuilder(strCompany).InitialCatalog & ".sqlite") & """ """ & Path.Combine(strHome, "paldata", "paldbSample.sqlite") & """").WaitForExit()
+            Dim psi As New ProcessStartInfo("bash", "-c '" & File.ReadAllLines(Programs.DataImporterTests.FindRepoFile("README.md")).Single(Function(l) l.Contains("DELETE FROM tblUserSession")).Trim().Replace("'", "'\''") & "'") With {
+                .UseShellExecute = False, .RedirectStandardError = True}
+            psi.EnvironmentVariables("HOME") = strHome
+            Using prc As Process = Process.Start(psi)
+                Dim strError As String = prc.StandardError.ReadToEnd()
+                prc.WaitForExit()
+                Assert.True(prc.ExitCode = 0, strError)
+            End Using
+            Directory.Delete(strHome, True)
+            Dim blnAsked As Boolean = False
+            StartSession.Start(server, strCompany,
+                Function(dlg)
+                    If dlg.GetType().Name <> "MessageBoxForm" OrElse Not CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)).StartsWith("This user session is already active!") Then Return False
+                    blnAsked = True
+                    dlg.DialogResult = DialogResult.Yes
+                    Return True
+                End Function).Dispose()
+            Assert.False(blnAsked)
         End Sub
 
     End Class
