@@ -144,6 +144,11 @@ Namespace Start
             End Try
         End Sub
 
+        ''' <summary>CreateUserSession's question whether to end the user's earlier session (Mono's message box keeps its text in msgbox_text).</summary>
+        Private Shared Function IsSessionQuestion(ByVal dlg As Form) As Boolean
+            Return dlg.GetType().Name = "MessageBoxForm" AndAlso CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)).StartsWith("This user session is already active!")
+        End Function
+
         ''' <summary>
         ''' A second start on the company the first one signed into: the first run's session row
         ''' stays (under Mono the landing page that removes it at its close is never made), so
@@ -157,7 +162,7 @@ Namespace Start
             Dim lstListed As List(Of String) = Nothing
             StartSession.Start(server, strCompany,
                 Function(dlg)
-                    If dlg.GetType().Name <> "MessageBoxForm" OrElse Not CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)).StartsWith("This user session is already active!") Then Return False
+                    If Not IsSessionQuestion(dlg) Then Return False
                     lstListed = New Global.Palladium.ViewModels.UserSessionListViewModel(mSystemVariables.cn.ConnectionString).UsersList.Select(Function(u) u.UserName).ToList()
                     dlg.DialogResult = DialogResult.Yes
                     Return True
@@ -189,7 +194,7 @@ Namespace Start
             Dim blnAsked As Boolean = False
             StartSession.Start(server, strCompany,
                 Function(dlg)
-                    If dlg.GetType().Name <> "MessageBoxForm" OrElse Not CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)).StartsWith("This user session is already active!") Then Return False
+                    If Not IsSessionQuestion(dlg) Then Return False
                     blnAsked = True
                     dlg.DialogResult = DialogResult.Yes
                     Return True
