@@ -201,8 +201,8 @@ namespace Palladium.Views.AccountsReceivable
         {
             GoogleMaps pam = new GoogleMaps();
             // The customer name is removed from the ship description, so the map gets only the
-            // address part. If CustName is empty, Replace throws ArgumentException.
-            pam.SetLocation(_salesInvoiceViewViewModel.ShipDescription.Replace(_salesInvoiceViewViewModel.CustName, ""));
+            // address part. If CustName is empty, the ship description is used as it is.
+            pam.SetLocation(string.IsNullOrEmpty(_salesInvoiceViewViewModel.CustName) ? _salesInvoiceViewViewModel.ShipDescription : _salesInvoiceViewViewModel.ShipDescription.Replace(_salesInvoiceViewViewModel.CustName, ""));
             pam.Show();
         }
 
@@ -824,6 +824,7 @@ namespace Palladium.Views.AccountsReceivable
         private void SalesViewModel_EventOpenInvJournalCodes(Palladium.ViewModels.InvJournalCodesViewModel invJournalCodesViewModel)
         {
             InvJournalCodes invJournalCodes = new InvJournalCodes(invJournalCodesViewModel);
+            invJournalCodes.ShowDialog();
         }
 
         private void SalesViewModel_EventOpenPriceCheck(string partNumber)
