@@ -180,8 +180,17 @@ namespace Palladium.Views.Warehouse
         // Close Stock Pick Form
         protected override void OnClosing(CancelEventArgs e)
         {
-            // Handlers are removed before the close is confirmed, so if the user cancels the close
-            // the window stays open but no longer answers view model requests.
+            // CloseForm returns false only when the user declines to discard, which cancels the
+            // close.
+            e.Cancel = CloseForm() ? false : true;
+            if (e.Cancel)
+            {
+                base.OnClosing(e);
+                return;
+            }
+
+            // Handlers are removed only once the close is confirmed, so a cancelled close leaves
+            // the window answering view model requests.
             _stockPickViewModel.EventOpenSalesDocPickerForm -= StockPickViewModel_EventOpenSalesDocPickerForm;
             _stockPickViewModel.EventOpenFileBrowserForm -= StockPickViewModel_EventOpenFileBrowserForm;
             _stockPickViewModel.EventOpenUserEnteredForm -= StockPickViewModel_EventOpenUserEnteredForm;
@@ -192,10 +201,6 @@ namespace Palladium.Views.Warehouse
             _stockPickViewModel.EventCloseStockPickForm -= StockPickViewModel_EventCloseStockPickForm;
             _stockPickViewModel.EventFocussedGridCell -= _stockPickViewModel_EventFocussedGridCell;
             _stockPickViewModel.EventOpenActiveReportView -= _stockPickViewModel_EventOpenActiveReportView;
-
-            // CloseForm returns false only when the user declines to discard, which cancels the
-            // close.
-            e.Cancel = CloseForm() ? false : true;
 
             base.OnClosing(e);
         }
