@@ -227,8 +227,8 @@ namespace Palladium.ViewModels.AccountsPayable
                 VendorGridData = new ObservableCollection<VendorEntity>(VendorData);
             }
             // Reached even when nothing was loaded; the count then comes from whatever grid is
-            // current, and throws if loading failed and the grid is null.
-            TotalVendors = VendorGridData.Count;
+            // current, and is zero if loading failed and the grid is null.
+            TotalVendors = VendorGridData != null ? VendorGridData.Count : 0;
         }
         /// <summary>
         /// Any selection other than "All Vendors" keeps only vendors flagged preferred. The filter
@@ -251,7 +251,7 @@ namespace Palladium.ViewModels.AccountsPayable
             {
                 VendorGridData = new ObservableCollection<VendorEntity>(VendorData);
             }
-            TotalVendors = VendorGridData.Count;
+            TotalVendors = VendorGridData != null ? VendorGridData.Count : 0;
         }
 
         /// <summary>
