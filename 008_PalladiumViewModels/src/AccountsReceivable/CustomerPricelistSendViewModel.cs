@@ -16,6 +16,7 @@ using System.Collections.ObjectModel;
 using System.Data;
 using System.Globalization;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows.Forms;
 
 
@@ -45,6 +46,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         private bool _isCheckedIncludeZeroPrices;
         private ContractBillingDB _contractBillingDB;
         public arCustPricelistSend report;
+        private int _pricelistsByDateVersion;
 
         public string CustomerSendPricelistTitle
         {
@@ -273,10 +275,15 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 // The list and the selection are cleared before the await, so a stale range from
                 // the previous price list cannot be sent while the new ranges load.
+                int version = ++_pricelistsByDateVersion;
                 PricelistsByDate.Clear();
                 SelectedPricelistsByDate = null;
 
                 ObservableCollection<PriceListsByDateEntity> dateReport = new ObservableCollection<PriceListsByDateEntity>(await _customerPricelistSendDB.GetPricelistsByDate(SelectedPrice));
+                if (version != _pricelistsByDateVersion)
+                {
+                    return;
+                }
                 if (dateReport != null && dateReport.Count > 0)
                 {
                     foreach (PriceListsByDateEntity pl in dateReport)
@@ -523,7 +530,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                 if (customerDelMethod == 1)
                                 {
-                                    SendCustomerPriceListMail(customerForList.CustomerName, clsFormSets);
+                                    await SendCustomerPriceListMail(customerForList.CustomerName, clsFormSets);
                                 }
                                 else
                                 {
@@ -538,7 +545,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         {
                                             report.Run(false);
                                             GrapeCity.ActiveReports.PrintExtension.Print(report.Document, false, false);
-                                            SendCustomerPriceListMail(customerForList.CustomerName, clsFormSets);
+                                            await SendCustomerPriceListMail(customerForList.CustomerName, clsFormSets);
                                         }
                                         else
                                         {
@@ -551,7 +558,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                             else if (IsCheckedEmail)
                             {
-                                SendCustomerPriceListMail(customerForList.CustomerName, clsFormSets);
+                                await SendCustomerPriceListMail(customerForList.CustomerName, clsFormSets);
                             }
                         }
                     }
@@ -571,7 +578,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         //Email Pricelist if there is a Email Pricelist
-        public async void SendCustomerPriceListMail(string customerName, FormsSets formsSets)
+        public async Task SendCustomerPriceListMail(string customerName, FormsSets formsSets)
         {
             Email email = new Email();
             CustomerEntity custdata = await _contractBillingDB.GetCustomerData(customerName);
