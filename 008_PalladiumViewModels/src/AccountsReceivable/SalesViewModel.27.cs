@@ -91,7 +91,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
 
                 IEnumerable<OrderDocDTEntity> orderDocDTObj = await _salesDB.GetOrderDocDTForLoadDoc(_existingSOSQNumber, LineNosCommaSeparated, DefaultOptions.GPCalcInvLevel, DefaultOptions.GPCalcLPP, DefaultInvLocation);
-                ObservableCollection<OrderDocDTEntity> orderDocDTEntity = new ObservableCollection<OrderDocDTEntity>(orderDocDTObj);
+                ObservableCollection<OrderDocDTEntity> orderDocDTEntity = new ObservableCollection<OrderDocDTEntity>(orderDocDTObj.OrderBy(x => x.DiscountTax || x.DelCost));
                 #endregion
 
                 #region Set Conversion Document Number
@@ -355,10 +355,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                             // SalesEntities is indexed by i, the position in orderDocDTEntity, so
                             // the two lists stay aligned only while every earlier row also added
-                            // an entry. A discount-tax or delivery-cost row adds nothing here, so
-                            // any line after such a row indexes a position that does not exist yet
-                            // and throws, which the outer catch turns into an error dialog and a
-                            // cleared form.
+                            // an entry. Discount-tax and delivery-cost rows add nothing here, so
+                            // they are ordered after all sales rows when the rows are loaded.
                             SalesEntities.Add(new SalesEntity());
                             SalesEntities[i].LineNumber = orderDocDTEntity[i].LineNo;
                             SalesEntities[i].RowId = index;
@@ -698,9 +696,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                 #region Set Serial Numbers
                 for (int i = 0; i < SalesEntities.Count; i++)
                 {
-                    // Serials are requested by grid position i rather than by the line's
-                    // LineNumber, and serial.LineNumber uses the same position.
-                    IEnumerable<OrderDocDTSerialEntity> serialdata = await _salesDB.GetOrderDocDTForConversion(_existingSOSQNumber, i);
+                    // Serials are requested by the line's LineNumber, while serial.LineNumber
+                    // uses the grid position i.
+                    IEnumerable<OrderDocDTSerialEntity> serialdata = await _salesDB.GetOrderDocDTForConversion(_existingSOSQNumber, SalesEntities[i].LineNumber);
                     ObservableCollection<OrderDocDTSerialEntity> orderDocDTSerialEntity = new ObservableCollection<OrderDocDTSerialEntity>(serialdata);
                     _serialNumbers = new List<SerialNumberEntity>();
 
