@@ -70,7 +70,7 @@ namespace Palladium.ViewModels
                             if (!string.IsNullOrEmpty(item.Number) && (item.LineNumber != -1 || isInvokeRecord))
                             {
                                 if (item.Type == 1 || item.Type == 11)
-                                    itemQty = item.Type;
+                                    itemQty = item.Qty;
                                 else
                                     itemQty = item.StockQty;
 
