@@ -38,6 +38,7 @@ namespace Palladium.ViewModels.HelperClasses
         private string DocNumber = string.Empty;
         private string UniqueNumber = string.Empty;
         public string PosDrawer = string.Empty;
+        private readonly TaskCompletionSource<bool> settingsLoaded = new TaskCompletionSource<bool>();
 
         public string ReportMerchantId = string.Empty;
         public string ReportTerminalId = string.Empty;
@@ -118,11 +119,11 @@ namespace Palladium.ViewModels.HelperClasses
                 }
 
                 terminalID = posId;
-
+                settingsLoaded.TrySetResult(true);
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-                throw;
+                settingsLoaded.TrySetException(ex);
             }
         }
 
@@ -132,6 +133,7 @@ namespace Palladium.ViewModels.HelperClasses
             {
                 string[] result = new string[2];
                 await Task.Delay(1000);
+                await settingsLoaded.Task;
                 SocketConnection();
                 SignOn();
                 SingOnResponse();
@@ -217,8 +219,8 @@ namespace Palladium.ViewModels.HelperClasses
                 while (bytesReceived > 0)
                 {
                     ASCIIEncoding encodingAscii = new ASCIIEncoding();
-                    stringReponse += encodingAscii.GetString(receiveBuffer);
-                    bytesReceived--;
+                    stringReponse += encodingAscii.GetString(receiveBuffer, 0, bytesReceived);
+                    bytesReceived = 0;
                 }
                 String[] strLists = stringReponse.Split('|');
                 if (strLists.Length > 2)
@@ -350,8 +352,8 @@ namespace Palladium.ViewModels.HelperClasses
                 while (bytesReceived > 0)
                 {
                     ASCIIEncoding encodingAscii = new ASCIIEncoding();
-                    stringReponse += encodingAscii.GetString(receiveBuffer);
-                    bytesReceived--;
+                    stringReponse += encodingAscii.GetString(receiveBuffer, 0, bytesReceived);
+                    bytesReceived = 0;
                 }
                 if (stringReponse.Contains("|"))
                 {
