@@ -128,7 +128,7 @@ namespace Palladium.ViewModels.HelperClasses
 									tempTaxObj.InputTaxCode = SelectedSalesEntity.TaxCode;
 									// For this column the line amount is taken as it stands and is
 									// not recomputed from price.
-									var UnitPrice = (SelectedSalesEntity.Amount + (SelectedSalesEntity.Discount * -1)) / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
+									var UnitPrice = (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) == 0 ? 0 : (SelectedSalesEntity.Amount + (SelectedSalesEntity.Discount * -1)) / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
 
 									if (hasUseMTV)
 									{
@@ -214,7 +214,7 @@ namespace Palladium.ViewModels.HelperClasses
 										var unitPrice = Convert.ToDecimal(SelectedSalesEntity.Price);
 										SelectedSalesEntity.Amount = Math.Round((quantity * unitPrice), 2);
 									}
-									var u = (isFromWorkshop && qtyFromWorkshop == 0) ? 0 : SelectedSalesEntity.Amount / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
+									var u = (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) == 0 ? 0 : SelectedSalesEntity.Amount / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
 									((TaxLine)SelectedSalesEntity.TaxObject).InputLineAmount = SelectedSalesEntity.Amount;
 
 									if (hasUseMTV)
@@ -280,7 +280,7 @@ namespace Palladium.ViewModels.HelperClasses
 									var UnitPrice = Convert.ToDecimal(SelectedSalesEntity.Price);
 									SelectedSalesEntity.Amount = Math.Round((Convert.ToDecimal(isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) * Convert.ToDecimal(SelectedSalesEntity.Price)), 2);
 
-									var u = (SelectedSalesEntity.Amount + (SelectedSalesEntity.Discount * -1)) / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
+									var u = (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) == 0 ? 0 : (SelectedSalesEntity.Amount + (SelectedSalesEntity.Discount * -1)) / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
 									((TaxLine)SelectedSalesEntity.TaxObject).InputLineAmount = SelectedSalesEntity.Amount;
 
 									if (hasUseMTV)
@@ -329,7 +329,7 @@ namespace Palladium.ViewModels.HelperClasses
 
 									if (!tempTaxObj.LineNotValid)
 									{
-										var u = (isFromWorkshop && qtyFromWorkshop == 0) ? 0 : SelectedSalesEntity.Amount / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
+										var u = (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) == 0 ? 0 : SelectedSalesEntity.Amount / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
 										// MTV eligibility is re-derived from the stored code and
 										// part number, using the same override and affected-code
 										// rules as the other columns.
@@ -409,7 +409,7 @@ namespace Palladium.ViewModels.HelperClasses
 									TaxLine tempTaxObj = (TaxLine)SelectedSalesEntity.TaxObject;
 									var UnitPrice = Convert.ToDecimal(SelectedSalesEntity.Price);
 									SelectedSalesEntity.Amount = Math.Round((Convert.ToDecimal(isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) * Convert.ToDecimal(SelectedSalesEntity.Price)), 2);
-									var u = (SelectedSalesEntity.Amount + (SelectedSalesEntity.Discount * -1)) / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
+									var u = (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty) == 0 ? 0 : (SelectedSalesEntity.Amount + (SelectedSalesEntity.Discount * -1)) / (isFromWorkshop ? qtyFromWorkshop : SelectedSalesEntity.Qty);
 									((TaxLine)SelectedSalesEntity.TaxObject).InputLineAmount = SelectedSalesEntity.Amount;
 
 									if (hasUseMTV)
