@@ -598,9 +598,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         if (item.Type == 1 || item.Type == 11)
                         {
-                            // For Type 1 or 11 the quantity used is the Type value itself, not
+                            // Type 1 and type 11 lines price on the entered quantity, not
                             // StockQty.
-                            stockQty = item.Type;
+                            stockQty = item.Qty;
                         }
                         else
                         {
