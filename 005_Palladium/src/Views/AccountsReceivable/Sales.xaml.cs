@@ -215,8 +215,8 @@ namespace Palladium.Views.AccountsReceivable
         {
             GoogleMaps googleMaps = new GoogleMaps();
             // The customer name is stripped from the ship description before it is used as the map
-            // location.
-            googleMaps.SetLocation(_salesViewModel.ShipDescription.Replace(_salesViewModel.CustName.ToString(), ""));
+            // location. If CustName is empty, the ship description is used as it is.
+            googleMaps.SetLocation(string.IsNullOrEmpty(_salesViewModel.CustName) ? _salesViewModel.ShipDescription : _salesViewModel.ShipDescription.Replace(_salesViewModel.CustName, ""));
             googleMaps.Show();
         }
 
