@@ -339,7 +339,7 @@ namespace Palladium.Views.AccountsReceivable
             GoogleMaps googleMaps = new GoogleMaps();
             if (!String.IsNullOrEmpty(_contractBillingViewModel.ShipDescription))
             {
-                googleMaps.SetLocation(_contractBillingViewModel.ShipDescription.Replace(_contractBillingViewModel.CustName, ""));
+                googleMaps.SetLocation(string.IsNullOrEmpty(_contractBillingViewModel.CustName) ? _contractBillingViewModel.ShipDescription : _contractBillingViewModel.ShipDescription.Replace(_contractBillingViewModel.CustName, ""));
                 googleMaps.Show();
             }
         }
