@@ -275,6 +275,7 @@ namespace Palladium.Views.Workshop
         private void CreateQuotationViewModel_EventOpenInvJournalCodes(InvJournalCodesViewModel invJournalCodesViewModel)
         {
             InvJournalCodes invJournalCodes = new InvJournalCodes(invJournalCodesViewModel);
+            invJournalCodes.ShowDialog();
         }
 
         /// <summary>
