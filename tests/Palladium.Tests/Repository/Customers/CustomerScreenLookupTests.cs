@@ -38,13 +38,13 @@ namespace Palladium.Tests.Repository.Customers
             var db = new CustomerTradingTimesDB();
             await db.AddCustomerTradingTimes(new List<CustomerTradingTimesEntity>
             {
-                new CustomerTradingTimesEntity { CustName = "H16C", Day = "Monday", EnqType = "Trading", FromTime = new TimeSpan(8, 0, 0), ToTime = new TimeSpan(17, 0, 0), IsEnabled = true },
-                new CustomerTradingTimesEntity { CustName = "H16C", Day = "Monday", EnqType = "Delivery", FromTime = new TimeSpan(10, 0, 0), ToTime = new TimeSpan(12, 0, 0), IsEnabled = true },
+                new CustomerTradingTimesEntity { CustName = "TTC", Day = "Monday", EnqType = "Trading", FromTime = new TimeSpan(8, 0, 0), ToTime = new TimeSpan(17, 0, 0), IsEnabled = true },
+                new CustomerTradingTimesEntity { CustName = "TTC", Day = "Monday", EnqType = "Delivery", FromTime = new TimeSpan(10, 0, 0), ToTime = new TimeSpan(12, 0, 0), IsEnabled = true },
             });
 
-            var trading = await db.GetCustomerTradingTimes("H16C", "2");
-            var delivery = await db.GetCustomerDelTimes("H16C", "2");
-            var sunday = await db.GetCustomerTradingTimes("H16C", "1");
+            var trading = await db.GetCustomerTradingTimes("TTC", "2");
+            var delivery = await db.GetCustomerDelTimes("TTC", "2");
+            var sunday = await db.GetCustomerTradingTimes("TTC", "1");
 
             Assert.Equal(new TimeSpan(8, 0, 0), trading.Tfrom.TimeOfDay);
             Assert.Equal(new TimeSpan(17, 0, 0), trading.Tto.TimeOfDay);
@@ -55,11 +55,11 @@ namespace Palladium.Tests.Repository.Customers
         [Fact]
         public async Task CurrencyComesWithItsLatestRateAndTheCodTermIsFound()
         {
-            Run("INSERT INTO tblCurrency (strCurrency, strCurrName) VALUES ('H16', 'Test money');" +
-                "INSERT INTO tblCurrencyExc (strCurrency, dteDate, decRate) VALUES ('H16', '2026-01-01', 1.5), ('H16', '2026-03-01', 1.75);" +
-                "INSERT INTO tblTerms (strTerm, bitCOD) VALUES ('H16 COD', 1)");
+            Run("INSERT INTO tblCurrency (strCurrency, strCurrName) VALUES ('TST', 'Test money');" +
+                "INSERT INTO tblCurrencyExc (strCurrency, dteDate, decRate) VALUES ('TST', '2026-01-01', 1.5), ('TST', '2026-03-01', 1.75);" +
+                "INSERT INTO tblTerms (strTerm, bitCOD) VALUES ('TST COD', 1)");
 
-            var currency = await new CurrencyDB().GetCurrencyDetailsByCur("H16");
+            var currency = await new CurrencyDB().GetCurrencyDetailsByCur("TST");
             var term = await new TermDB().GetCodTerms();
 
             Assert.Equal(1.75m, currency.ExRate);
@@ -71,9 +71,9 @@ namespace Palladium.Tests.Repository.Customers
         public async Task VatNumberIsSavedWithTheCustomer()
         {
             var db = new CustomerDB();
-            await db.SaveAddEditCustomerDetails(new CustomerDetailEntity { CustomerName = "H16VAT", Description = "Vat Ltd", VAT = "GB123456789" });
+            await db.SaveAddEditCustomerDetails(new CustomerDetailEntity { CustomerName = "VATC", Description = "Vat Ltd", VAT = "GB123456789" });
 
-            Assert.Equal("GB123456789", (await db.GetSingleCustomer("H16VAT")).Single().VAT);
+            Assert.Equal("GB123456789", (await db.GetSingleCustomer("VATC")).Single().VAT);
         }
     }
 }

@@ -36,8 +36,8 @@ namespace Palladium.Tests.ViewModels.AccountsReceivable
             vm.EventCloseCustomerAddEditForm += () => closed = true;
 
             vm.IsCustomerNumberVisible = true;
-            vm.CustomerNumber = "H18CUST";
-            vm.CustomerName = "H18 Traders";
+            vm.CustomerNumber = "SAVECUST";
+            vm.CustomerName = "Save Traders";
             vm.SelectedTermsCombo = new TermEntity { Term = "30 Days" };
             vm.SelectedSalesPersonsCombo = new UtilitySalesPersonEntity();
             vm.SelectedDeliveryMethodsCombo = "- None -";
@@ -56,13 +56,13 @@ namespace Palladium.Tests.ViewModels.AccountsReceivable
             await Until(() => closed);
 
             using (var cn = new SqlConnection(_cnnString))
-            using (var cmd = new SqlCommand("SELECT strCustDesc, strPhone, strTerm FROM tblCustomers WHERE strCustName = 'H18CUST'", cn))
+            using (var cmd = new SqlCommand("SELECT strCustDesc, strPhone, strTerm FROM tblCustomers WHERE strCustName = 'SAVECUST'", cn))
             {
                 cn.Open();
                 using (var reader = cmd.ExecuteReader())
                 {
                     Assert.True(reader.Read());
-                    Assert.Equal("H18 Traders", reader.GetString(0));
+                    Assert.Equal("Save Traders", reader.GetString(0));
                     Assert.Equal("(416) 555-1234", reader.GetString(1));
                     Assert.Equal("30 Days", reader.GetString(2));
                 }
