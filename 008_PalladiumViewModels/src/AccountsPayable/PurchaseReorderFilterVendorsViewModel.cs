@@ -192,11 +192,11 @@ namespace Palladium.ViewModels.AccountsPayable
                 // "A1,,a1,B2," is sent as "A1,B2". A null list throws here and is reported through
                 // the error dialog.
                 string[] obj = DefaultSelectedPartNumbers.Split(',');
-                var targetNumbers130K = obj
+                var distinctPartNumbers = obj
                 .Where(x => !string.IsNullOrEmpty(x))
                 .Distinct(StringComparer.OrdinalIgnoreCase)
                 .ToArray();
-                var vendorsData = await _purchaseReorderFilterVendorsDB.GetVendorsList(string.Join(",", targetNumbers130K));
+                var vendorsData = await _purchaseReorderFilterVendorsDB.GetVendorsList(string.Join(",", distinctPartNumbers));
                 VendorData = new ObservableCollection<VendorEntity>(vendorsData);
                 // The grid gets its own copy of the loaded list, so search and filter can replace
                 // it while VendorData keeps every vendor for the next search or filter.
