@@ -834,6 +834,7 @@ namespace Palladium.Report.CS.Reports
             // 
             this.groupHeader1.Controls.AddRange(new GrapeCity.ActiveReports.SectionReportModel.ARControl[] {
             this.GroupNameSalesPerson1});
+            this.groupHeader1.DataField = "SalesPersonName";
             this.groupHeader1.Height = 0.2304688F;
             this.groupHeader1.Name = "groupHeader1";
             // 
