@@ -22,6 +22,10 @@ namespace Palladium.Report.CS.Reports
         public bool isSPLineLevel;
         public bool isApplyOverallDiscount;
 
+        // Revenue-weighted margin and revenue of the rows shown so far, for the footer margin.
+        private decimal marginRevenueSum;
+        private decimal revenueSum;
+
         public arSalesPerRepCommissionSummary()
 		{
 			//
@@ -40,6 +44,23 @@ namespace Palladium.Report.CS.Reports
             // start date, end date, overall-discount flag. Whatever reads the link depends on this
             // order. The flags print as "True" or "False".
             txtCommission1.HyperLink = txtName1.Value.ToString() + ";" + isSPLineLevel.ToString() + ";" + StartDate.Value.ToString() + ";" + EndDate.Value.ToString()+";"+ isApplyOverallDiscount.ToString();
+
+            if (txtMargin.Value != null && txtMargin.Value != DBNull.Value && txtRevenue1.Value != null && txtRevenue1.Value != DBNull.Value)
+            {
+                decimal revenue = Convert.ToDecimal(txtRevenue1.Value);
+                marginRevenueSum += Convert.ToDecimal(txtMargin.Value) * revenue;
+                revenueSum += revenue;
+            }
+        }
+
+        /// <summary>
+        /// Shows the overall margin as the revenue-weighted average of the row margins.
+        /// </summary>
+        private void groupFooterFormat(object sender, EventArgs e)
+        {
+            txtMarginGrpTotal.Value = revenueSum != 0 ? (object)(marginRevenueSum / revenueSum) : null;
+            marginRevenueSum = 0;
+            revenueSum = 0;
         }
 
         #region ActiveReports Designer generated code
@@ -461,6 +482,7 @@ namespace Palladium.Report.CS.Reports
             this.label1});
             this.groupFooter1.Height = 0.215F;
             this.groupFooter1.Name = "groupFooter1";
+            this.groupFooter1.Format += new System.EventHandler(this.groupFooterFormat);
             // 
             // txtMarginGrpTotal
             // 
@@ -474,7 +496,7 @@ namespace Palladium.Report.CS.Reports
             this.txtMarginGrpTotal.Style = "color: Black; font-size: 8pt; text-align: right; white-space: nowrap; ddo-char-set: 186; ddo-wrap-mode: nowrap";
             this.txtMarginGrpTotal.SummaryGroup = "groupHeader1";
             this.txtMarginGrpTotal.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group;
-            this.txtMarginGrpTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal;
+            this.txtMarginGrpTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.None;
             this.txtMarginGrpTotal.Text = "txtMargin";
             this.txtMarginGrpTotal.Top = 0.028F;
             this.txtMarginGrpTotal.Width = 0.9790001F;
