@@ -87,7 +87,7 @@ namespace Palladium.Common
         private async void GrdProject_BeforeEdit(object sender, DevExpress.Xpf.Grid.ShowingEditorEventArgs e)
         {
             //To populate Stage list
-            if (e.Column.FieldName == "ProjNumber")
+            if (e.Column.FieldName == "Stage")
             {
 				// An empty project number has no stages, so the selected stage is cleared and no
 				// lookup is made.
