@@ -237,7 +237,7 @@ namespace Palladium.ControlPanel.CompanySetup
             _itemDescriptionBuilderViewModel.EventEnabledFieldTypesUserControl -= _itemDescriptionBuilderViewModel_EventEnabledFieldTypesUserControl;
             // On cancel, the entities are restored from the TempItemDescriptionEntities snapshot,
             // so the caller does not see the edits.
-            if (DialogResult == false)
+            if (DialogResult != true)
             {
                 _itemDescriptionBuilderViewModel.ItemDescriptionEntities = new System.Collections.ObjectModel.ObservableCollection<InvItemDescriptionEntity>(_itemDescriptionBuilderViewModel.TempItemDescriptionEntities);
             }
