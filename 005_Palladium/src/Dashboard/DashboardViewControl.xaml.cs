@@ -418,7 +418,7 @@ namespace Palladium.Dashboard
                 // e.g. "EUR" can return any euro-zone culture, whichever the list yields first. If
                 // nothing matches, FirstOrDefault returns null and .Name throws, which sends
                 // control to the fallback below.
-                var culture = CultureInfo.GetCultures(CultureTypes.SpecificCultures).Where(x => new RegionInfo(x.LCID).ISOCurrencySymbol == currencySymbol).FirstOrDefault().Name;
+                var culture = CultureInfo.GetCultures(CultureTypes.SpecificCultures).Where(x => new RegionInfo(x.Name).ISOCurrencySymbol == currencySymbol).FirstOrDefault().Name;
                 return culture;
             }
             catch
@@ -1066,9 +1066,9 @@ namespace Palladium.Dashboard
             }
             catch (Exception ex)
             {
-                // Rethrowing this way resets the stack trace. The caller is the bar item click, so
-                // the splash flag is still cleared in finally.
-                throw ex;
+                // The caller is the bar item click, so the error is shown here and the splash flag
+                // is still cleared in finally.
+                ErrorDialog.ShowDialog(ex,false);
             }
             finally
             {
@@ -1111,6 +1111,10 @@ namespace Palladium.Dashboard
             try
             {
                 this.timerRefresh.Tick -= this.TimerRefresh_Tick;
+                if (this._dashboardViewViewModel == null)
+                {
+                    return;
+                }
                 this._dashboardViewViewModel.EventLoadDashbhoardDesignerXML -= this._dashboardViewViewModel_EventLoadDashbhoardDesignerXML;
 
                 this._dashboardViewViewModel.EventLoadCurrentSPParam -= this._dashboardViewViewModel_EventLoadCurrentSPParam;
