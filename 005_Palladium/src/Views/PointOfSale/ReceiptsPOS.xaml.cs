@@ -487,6 +487,13 @@ namespace Palladium.Views.PointOfSale
 
         protected override void OnClosing(CancelEventArgs e)
         {
+            // Decides whether the close goes ahead before any view-model handler is detached. If
+            // the user answers No, the close is cancelled and every handler stays attached.
+            e.Cancel = !CloseForm();
+            if (e.Cancel)
+            {
+                return;
+            }
             // EventOpenAuthorization is subscribed in the constructor but not removed here. It
             // stays attached after the window closes.
             _posReceiptsViewModel.EventOpenCustomerPickerForm -= POSReceiptsViewModel_EventOpenCustomerPickerForm;
@@ -505,10 +512,6 @@ namespace Palladium.Views.PointOfSale
             _posReceiptsViewModel.EventOpenActiveReportViewer -= _posReceiptsViewModel_EventOpenActiveReportViewer;
             _posReceiptsViewModel.EventOpenSplitPaymentForm -= _posReceiptsViewModel_EventOpenSplitPaymentForm;
             _posReceiptsViewModel.EventRePrintReceipt -= _posReceiptsViewModel_EventRePrintReceipt;
-            // Decides whether the close goes ahead only after every view-model handler has been
-            // detached. If the user answers No, the close is cancelled and this window stays open
-            // with none of those handlers attached, so later view-model events reach no dialog.
-            e.Cancel = !CloseForm();
         }
 
         private bool CloseForm()
