@@ -256,13 +256,14 @@ namespace Palladium.Views
                 //Logic to remove null time part in DateTime column type 
                 for (int i = 1; i < dtItemsSource.Columns.Count; i++)
                 {
-                    if (grdOptional.Columns[i].GetType() == typeof(DateTime))
+                    if (grdOptional.Columns[i].UnboundType == UnboundColumnType.DateTime)
                     {
                         for (int j = 0; j < dtItemsSource.Rows.Count; j++)
                         {
-                            if (Convert.ToDateTime(dtItemsSource.Rows[j][i].ToString()) == Convert.ToDateTime("0001/01/01"))
+                            DateTime cellDate;
+                            if (DateTime.TryParse(dtItemsSource.Rows[j][i].ToString(), out cellDate) && cellDate == Convert.ToDateTime("0001/01/01"))
                             {
-                                grdOptional.SetFocusedRowCellValue(grdOptional.Columns[j], string.Empty);
+                                dtItemsSource.Rows[j][i] = string.Empty;
                             }
                         }
                     }
