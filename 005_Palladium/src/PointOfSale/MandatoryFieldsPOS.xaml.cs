@@ -192,7 +192,7 @@ namespace Palladium.PointOfSale
                     }
                 }
 
-                if (ctl.Text.Length == 1)
+                if (ctl.Text.Length > 0)
                 {
                     if (mandatoryFieldDetail.ControlValue == null || mandatoryFieldDetail.ControlValue == string.Empty)
                     {
@@ -219,30 +219,22 @@ namespace Palladium.PointOfSale
         }
 
         /// <summary>
-        /// A date counts as filled when it differs from the stored value and as unfilled when it
-        /// equals it. The new value is then stored for the next comparison.
+        /// A date counts as filled when it differs from PL_MinDate and as unfilled when it
+        /// equals it or is cleared. The new value is then stored in the detail list.
         /// </summary>
         private void OptFieldsDatePicker_EditValueChanged(object sender, EditValueChangedEventArgs e)
         {
             try
             {
                 DateEdit ctl = (DateEdit)sender;
-                // If no detail matches, the comparison is made against default(DateTime).
-                DateTime controlValue = new DateTime();
-
-                for (int i = 0; i < _mandatoryFieldsDetailList.Count; i++)
-                {
-                    if (_mandatoryFieldsDetailList[i].ControlName == ctl.Name)
-                    {
-                        controlValue = Convert.ToDateTime(_mandatoryFieldsDetailList[i].ControlValue);
-                        break;
-                    }
-                }
-                if (Convert.ToDateTime(ctl.EditValue) != controlValue)
+                DateTime minDate = Convert.ToDateTime(SystemVariables.PL_MinDate);
+                bool wasFilled = e.OldValue != null && Convert.ToDateTime(e.OldValue) != minDate;
+                bool isFilled = ctl.EditValue != null && Convert.ToDateTime(ctl.EditValue) != minDate;
+                if (isFilled && !wasFilled)
                 {
                     _outstandingMandatoryFields--;
                 }
-                else
+                else if (!isFilled && wasFilled)
                 {
                     _outstandingMandatoryFields++;
                 }
@@ -251,7 +243,7 @@ namespace Palladium.PointOfSale
                 {
                     if (_mandatoryFieldsDetailList[i].ControlName == ctl.Name)
                     {
-                        _mandatoryFieldsDetailList[i].ControlValue = ctl.EditValue.ToString();
+                        _mandatoryFieldsDetailList[i].ControlValue = (ctl.EditValue ?? SystemVariables.PL_MinDate).ToString();
                         break;
                     }
                 }
@@ -295,9 +287,9 @@ namespace Palladium.PointOfSale
 
                 if (found)
                 {
-                    // The counter is decremented only when the stored index is 0, and it is never
+                    // The counter is decremented only when the stored value is empty, and it is never
                     // taken below zero here. Clearing the selection adds one back.
-                    if (ctl.SelectedIndex > -1 && mandatoryFieldDetail.SelectedIndex == 0)
+                    if (ctl.SelectedIndex > -1 && string.IsNullOrEmpty(mandatoryFieldDetail.ControlValue))
                     {
                         _outstandingMandatoryFields = _outstandingMandatoryFields > 0 ? _outstandingMandatoryFields - 1 : _outstandingMandatoryFields;
                     }
@@ -316,7 +308,7 @@ namespace Palladium.PointOfSale
                 {
                     // Text that matches no item follows the same empty/non-empty rule as a text
                     // box, and the stored index is reset to -1.
-                    if (ctl.Text.Length == 1)
+                    if (ctl.Text.Length > 0)
                     {
                         if (mandatoryFieldDetail.ControlValue == null || mandatoryFieldDetail.ControlValue == string.Empty)
                         {
