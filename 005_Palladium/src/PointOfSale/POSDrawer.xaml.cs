@@ -36,7 +36,7 @@ namespace Palladium.PointOfSale
             this.InitializeComponent();
             this._posDrawerViewModel = posDrawerViewModel;
             // These events let the view model ask the window to open pickers, preselect tender
-            // types or close. All but EventAccountPicker are removed again in OnClosing.
+            // types or close. All of them are removed again in OnClosing.
             this._posDrawerViewModel.EventOpenProfitCenterForm += new POSDrawerViewModel.DlgtOpenProfitCenterForm(this._posDrawerViewModel_EventOpenProfitCenterForm);
             this._posDrawerViewModel.EventOpenCustomerPickerForm += new POSDrawerViewModel.DlgtOpenCustomerPickerForm(this._posDrawerViewModel_EventOpenCustomerPickerForm);
             this._posDrawerViewModel.EventSelectTenderTypeItems += new POSDrawerViewModel.DlgtSelectTenderTypeItems(this._posDrawerViewModel_EventSelectTenderTypeItems);
@@ -182,10 +182,11 @@ namespace Palladium.PointOfSale
         protected override void OnClosing(CancelEventArgs e)
         {
             // Detaching here stops the view model from calling back into a closed window and keeps
-            // the window from being held in memory. EventAccountPicker is not detached.
+            // the window from being held in memory.
             this._posDrawerViewModel.EventOpenProfitCenterForm -= new POSDrawerViewModel.DlgtOpenProfitCenterForm(this._posDrawerViewModel_EventOpenProfitCenterForm);
             this._posDrawerViewModel.EventOpenCustomerPickerForm -= new POSDrawerViewModel.DlgtOpenCustomerPickerForm(this._posDrawerViewModel_EventOpenCustomerPickerForm);
             this._posDrawerViewModel.EventSelectTenderTypeItems -= new POSDrawerViewModel.DlgtSelectTenderTypeItems(this._posDrawerViewModel_EventSelectTenderTypeItems);
+            this._posDrawerViewModel.EventAccountPicker -= new POSDrawerViewModel.DlgtOpenAccountPicker(this._posDrawerViewModel_EventAccountPicker);
             this._posDrawerViewModel.EventCloseForm -= new POSDrawerViewModel.DlgtEventCloseForm(this._posDrawerViewModel_EventCloseForm);
             base.OnClosing(e);
         }
