@@ -10,11 +10,11 @@ namespace Palladium.PointOfSale
     {
         private POSDrawerStatsViewModel _pOSDrawerStatsViewModel = null;
         /// <summary>
-        /// Only sets the data context; no InitializeComponent call appears here, so the XAML
-        /// content is never loaded by this constructor.
+        /// Loads the XAML content and sets the data context.
         /// </summary>
         public POSDrawerStats(POSDrawerStatsViewModel pOSDrawerStatsViewModel)
         {
+            InitializeComponent();
             _pOSDrawerStatsViewModel = pOSDrawerStatsViewModel;
             this.DataContext = _pOSDrawerStatsViewModel;
         }
