@@ -72,12 +72,12 @@ namespace Palladium.PointOfSale
         }
 
         /// <summary>
-        /// DialogResult can only be set on a window shown as a dialog, and is only overwritten once
-        /// it already has a value; Close runs either way.
+        /// DialogResult can only be set on a window shown as a dialog, and is only set while
+        /// it has no value yet; Close runs either way.
         /// </summary>
         private void OnEventCloseForm(bool isOk)
         {
-            if (DialogResult.HasValue)
+            if (!DialogResult.HasValue)
                 DialogResult = isOk;
             Close();
         }
