@@ -97,7 +97,14 @@ namespace Palladium.PointOfSale
         /// </summary>
         private void PriceCheckViewModel_EventClosePOSForm()
         {
-            DialogResult = true;
+            try
+            {
+                DialogResult = true;
+            }
+            catch (System.InvalidOperationException)
+            {
+                // DialogResult can only be set on a window shown with ShowDialog.
+            }
             Close();
         }
         /// <summary>
