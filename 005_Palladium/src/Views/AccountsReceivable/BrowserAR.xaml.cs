@@ -525,12 +525,15 @@ namespace Palladium.Views.AccountsReceivable
         }
 
         /// <summary>
-        /// The printing system raises this event once for each sheet. e.Index must stay within
-        /// _sheetNames, which the export methods fill in tab order before exporting.
+        /// The printing system raises this event once for each sheet. _sheetNames is filled in tab
+        /// order by the all-tab exports; a sheet past its end keeps the name from the export options.
         /// </summary>
         private void PrintingSystem_XlSheetCreated(object sender, XlSheetCreatedEventArgs e)
         {
-            e.SheetName = Convert.ToString(_sheetNames[e.Index]);
+            if (e.Index < _sheetNames.Count)
+            {
+                e.SheetName = Convert.ToString(_sheetNames[e.Index]);
+            }
         }
 
         private void BrowserARViewModel_EventExportToExcel(string selectedTabPage, bool isAllTabPage, string exportFilePath)
@@ -1083,6 +1086,7 @@ namespace Palladium.Views.AccountsReceivable
             if (e.Value == null)
             {
                 e.DisplayText = string.Empty;
+                return;
             }
 
             // Decimal cells that hold zero are shown blank, so only the non-zero ageing buckets
