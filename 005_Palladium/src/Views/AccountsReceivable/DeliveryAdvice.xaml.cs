@@ -390,14 +390,21 @@ namespace Palladium.Views.AccountsReceivable
         }
 
         /// <summary>
-        /// The view-model handlers are detached before CloseForm is asked. If the user then cancels
-        /// the close, the window stays open with these handlers still detached.
+        /// CloseForm is asked first; the view-model handlers are detached only when the close goes
+        /// ahead, so a cancelled close leaves them attached.
         /// EventOpenActiveReportView, EventOpenAttachementForm and EventOpenSalesDimensionsForm are
         /// attached in the constructor; of these, only EventOpenSalesDimensionsForm is removed
         /// here.
         /// </summary>
         protected override void OnClosing(CancelEventArgs e)
         {
+            // Cancel is set to the opposite of CloseForm, so false from CloseForm keeps the window
+            // open.
+            e.Cancel = !CloseForm();
+            if (e.Cancel)
+            {
+                return;
+            }
             this._deliveryAdviceViewModel.EventOpenSalesDocPickerForm -= new DeliveryAdviceViewModel.DlgtOpenSalesDocPickerForm(_deliveryAdviceViewModel_EventOpenSalesDocPickerForm);
             this._deliveryAdviceViewModel.EventOpenPriceCheck -= new DeliveryAdviceViewModel.DlgtOpenPriceCheck(this._deliveryAdviceViewModel_EventOpenPriceCheck);
             this._deliveryAdviceViewModel.EventOpenFormsSetupForm -= new DeliveryAdviceViewModel.DlgtOpenFormsSetupForm(this._deliveryAdviceViewModel_EventOpenFormsSetupForm);
@@ -422,9 +429,6 @@ namespace Palladium.Views.AccountsReceivable
             this._deliveryAdviceViewModel.EventCloseForm -= new DeliveryAdviceViewModel.DlgtCloseForm(DeliveryAdviceViewModel_EventCloseForm);
             this._deliveryAdviceViewModel.EventOpenSalesDimensionsForm -= new DeliveryAdviceViewModel.DlgtOpenSalesDimensionsForm(_deliveryAdviceViewModel_EventOpenSalesDimensionsForm);
             this._deliveryAdviceViewModel.EventGridLastrowFocus -= new DeliveryAdviceViewModel.DlgtGridLastRowFocus(DeliveryAdviceViewModel_EventGridLastrowFocus);
-            // Cancel is set to the opposite of CloseForm, so false from CloseForm keeps the window
-            // open.
-            e.Cancel = !CloseForm();
         }
 
         private bool CloseForm()
@@ -516,7 +520,8 @@ namespace Palladium.Views.AccountsReceivable
                     return;
                 }
                 else if (_deliveryAdviceViewModel.OrderDocDADTData != null && _deliveryAdviceViewModel.OrderDocDADTData.Count > 0 &&
-                    _deliveryAdviceViewModel.OrderDocDADTData[e.RowHandle].Type != 1)
+                    DeliveryAdviceGrid.GetRow(e.RowHandle) is OrderDocDADTEntity &&
+                    ((OrderDocDADTEntity)DeliveryAdviceGrid.GetRow(e.RowHandle)).Type != 1)
                 {
                     e.Cancel = true;
                     return;
@@ -576,13 +581,13 @@ namespace Palladium.Views.AccountsReceivable
         }
 
         /// <summary>
-        /// Records the last key for the view model. The WPF Key value is cast straight to a Windows
-        /// Forms Keys value; the numeric values of the two enums don't all line up. Shift+Tab is
+        /// Records the last key for the view model. The WPF Key value is converted to a Windows
+        /// Forms Keys value through its virtual-key code. Shift+Tab is
         /// stored as the Keys.JunjaMode value so the view model can tell it apart from Tab.
         /// </summary>
         private void DeliveryAdviceData_PreviewKeyDown(object sender, System.Windows.Input.KeyEventArgs e)
         {
-            _deliveryAdviceViewModel.Lastkeys = (Keys)e.Key;
+            _deliveryAdviceViewModel.Lastkeys = (Keys)System.Windows.Input.KeyInterop.VirtualKeyFromKey(e.Key);
             if (System.Windows.Input.Keyboard.Modifiers == System.Windows.Input.ModifierKeys.Shift && e.Key == System.Windows.Input.Key.Tab)
             {
                 _deliveryAdviceViewModel.Lastkeys = Keys.JunjaMode;
