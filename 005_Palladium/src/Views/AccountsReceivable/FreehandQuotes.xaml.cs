@@ -795,6 +795,12 @@ namespace Palladium.Views.AccountsReceivable
 
         protected override void OnClosing(CancelEventArgs e)
         {
+            e.Cancel = !CloseForm();
+            if (e.Cancel)
+            {
+                base.OnClosing(e);
+                return;
+            }
             // These detachments mirror the subscriptions made in the constructor.
             // EventOpenAttachementForm, EventOpenActiveReportViewer and
             // EventOpenSalesDocPickerForm are subscribed there, but only the last of these is
@@ -835,9 +841,8 @@ namespace Palladium.Views.AccountsReceivable
             _freehandQuotesViewModel.EventOpenMandatoryFieldsForm -= FreehandQuotesViewModel_EventOpenMandatoryFieldsForm;
             _freehandQuotesViewModel.EventGridLastrowFocus -= FreehandQuotesViewModel_EventGridLastrowFocus;
             _freehandQuotesViewModel.EventOpenCRMUserProcessingForm -= _freehandQuotesViewModel_EventOpenCRMUserProcessingForm;
-            // Cancel is set after every view-model handler has been detached, so a "No" answer
-            // keeps the window open with none of its dialogs wired to the view model.
-            e.Cancel = !CloseForm();
+            // Handlers are detached only once closing has been confirmed, so a "No" answer
+            // keeps the window open with its dialogs still wired to the view model.
             base.OnClosing(e);
         }
 
@@ -873,9 +878,9 @@ namespace Palladium.Views.AccountsReceivable
                 if (FreehandData.FocusedColumn.FieldName == FreehandFieldName.PartNumber.GetDescriptionAttribute())
                 {
                     // When Enter or Tab is pressed on an empty part number cell, the key is
-                    // swallowed and the inventory picker opens in its place. ActiveEditor is
-                    // assumed to be present on this column.
-                    if ((e.Key == Key.Return || e.Key == Key.Tab) && ((null == ((GridControl)sender).CurrentColumn.View.ActiveEditor.EditValue) || ((GridControl)sender).CurrentColumn.View.ActiveEditor.EditValue.ToString().Length == 0))
+                    // swallowed and the inventory picker opens in its place. With no editor
+                    // open, the cell's own value is checked.
+                    if ((e.Key == Key.Return || e.Key == Key.Tab) && Convert.ToString(((GridControl)sender).CurrentColumn.View.ActiveEditor != null ? ((GridControl)sender).CurrentColumn.View.ActiveEditor.EditValue : ((GridControl)sender).CurrentCellValue).Length == 0)
                     {
                         e.Handled = true;
                         _freehandQuotesViewModel.PickInventoryItem(FreehandData.FocusedRowHandle, FreehandData.FocusedColumn.FieldName, "");
@@ -885,8 +890,9 @@ namespace Palladium.Views.AccountsReceivable
                 {
                     // A Tab press on the description cell runs the after-edit logic only when the
                     // current cell value converts to exactly 1. Values that cannot be converted
-                    // throw.
-                    if ((e.Key == Key.Tab) &&  Convert.ToInt64(((GridControl)sender).CurrentCellValue) == 1)
+                    // are ignored.
+                    long descriptionValue;
+                    if ((e.Key == Key.Tab) && long.TryParse(Convert.ToString(((GridControl)sender).CurrentCellValue), out descriptionValue) && descriptionValue == 1)
                     {
                         _freehandQuotesViewModel.GridAfterEdit(FreehandFieldName.Description.GetDescriptionAttribute(),FreehandData.FocusedRowHandle,false);
                     }
