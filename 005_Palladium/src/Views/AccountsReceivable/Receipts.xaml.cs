@@ -305,7 +305,7 @@ namespace Palladium.Views.AccountsReceivable
         {
             if (_receiptsViewModel.CustomersListBinding != null && _receiptsViewModel.CustomersListBinding.Count > 0)
             {
-                int rowHandle = e.RowHandle;
+                int rowHandle = ((System.Collections.IList)_receiptsViewModel.CustomersListBinding).IndexOf(e.Row);
                 // Credit memos (TransType 2) cannot take a discount. The check is skipped while
                 // _isFlexAfterEditInProgres is set, so the view model's own edits during
                 // GridAfterEdit still reach the cell.
