@@ -37,6 +37,13 @@ namespace Palladium.Views.AccountsReceivable
             // each must be removed on close or older dialogs would react as well.
             _salesOrderEDIViewModel.eventOpenCustomerAddLinkedForm += SalesOrderEDIViewModel_eventOpenCustomerAddLinkedForm;
             _salesOrderEDIViewModel.eventCloseAddForm += SalesOrderEDIViewModel_eventCloseAddForm;
+            Closed += SalesOrderEDI_Closed;
+        }
+
+        private void SalesOrderEDI_Closed(object sender, EventArgs e)
+        {
+            _salesOrderEDIViewModel.eventOpenCustomerAddLinkedForm -= SalesOrderEDIViewModel_eventOpenCustomerAddLinkedForm;
+            _salesOrderEDIViewModel.eventCloseAddForm -= SalesOrderEDIViewModel_eventCloseAddForm;
         }
 
         private void SalesOrderEDIViewModel_eventOpenCustomerAddLinkedForm()
