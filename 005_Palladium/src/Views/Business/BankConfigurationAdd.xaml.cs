@@ -50,8 +50,8 @@ namespace Palladium.Views.Business
             btnRefreshBank.Command = bankConfigurationViewModel.RefreshBankCommand;
             btnVefiry.Command = bankConfigurationViewModel.VerifyBankConfigurationCommand;
 
-            // These handlers are removed only when the view model raises its close event, so
-            // closing the window another way leaves them attached.
+            // These handlers are removed when the view model raises its close event or when the
+            // window is closed another way.
             _bankConfigurationViewModel.eventCloseAddEditBankConfigurationForm += new BankConfigurationsViewModel.dlgtCloseAddEditAssetForm(_bankConfigurationViewModel_eventCloseAddEditBankConfigurationForm);
             _bankConfigurationViewModel.EventOpenAccountPickerForm += new BankConfigurationsViewModel.DlgtOpenAccountPickerForm(_bankConfigurationViewModel_EventOpenAccountPickerForm);
             Loaded += new RoutedEventHandler(WindowLoaded);
@@ -110,6 +110,11 @@ namespace Palladium.Views.Business
         protected override void OnClosing(System.ComponentModel.CancelEventArgs e)
         {
             base.OnClosing(e);
+            if (!e.Cancel)
+            {
+                _bankConfigurationViewModel.eventCloseAddEditBankConfigurationForm -= new BankConfigurationsViewModel.dlgtCloseAddEditAssetForm(_bankConfigurationViewModel_eventCloseAddEditBankConfigurationForm);
+                _bankConfigurationViewModel.EventOpenAccountPickerForm -= new BankConfigurationsViewModel.DlgtOpenAccountPickerForm(_bankConfigurationViewModel_EventOpenAccountPickerForm);
+            }
         }
     }
 }
