@@ -160,15 +160,14 @@ namespace Palladium.Views.CRM
         }
         protected override void OnClosing(CancelEventArgs e)
         {
-            // Each grid saves to its own file, but the unassigned and notification grids both
-            // write to the my-actions file and the last write wins.
+            // The unassigned and notification grids read the all-activities file and save none
+            // of their own.
             grdCRMAllActivity.SaveLayoutToXml(_cRMActivityViewModel.UserAllActivityLayoutPath);
             grdCRMAllAction.SaveLayoutToXml(_cRMActivityViewModel.UserAllActionLayoutPath);
             grdCRMMyActivity.SaveLayoutToXml(_cRMActivityViewModel.UserMyActivityLayoutPath);
             grdCRMMyAction.SaveLayoutToXml(_cRMActivityViewModel.UserMyActionLayoutPath);
-            grdCRMUnassignedActivity.SaveLayoutToXml(_cRMActivityViewModel.UserMyActionLayoutPath);
-            grdNotifications.SaveLayoutToXml(_cRMActivityViewModel.UserMyActionLayoutPath);
-            // eventOpenReportForm is not removed here and stays attached after the window closes.
+            // All view model handlers, including eventOpenReportForm, are removed here.
+            _cRMActivityViewModel.eventOpenReportForm -= _cRMActivityViewModel_eventOpenReportForm;
             _cRMActivityViewModel.eventOpenAddFormActivityCRM -= _cRMActivityViewModel_eventOpenAddFormActivityCRM;
             _cRMActivityViewModel.eventOpenAddFormDashboardAction -= _cRMActivityViewModel_eventOpenAddFormDashboardAction;
             _cRMActivityViewModel.eventOpenAddNotificationForm -= _cRMActivityViewModel_eventOpenAddNotificationForm;
