@@ -135,6 +135,7 @@ namespace Palladium.Views.ControlPanel
                 // matches the selected label are handed over, and the dropdown list here is only
                 // rewritten when the dialog returns IsOk.
                 vm.LabelName = companyOptionsViewModel.SelectedItemDescriptionEntity.Description;
+                string originalLabelName = vm.LabelName;
                 vm.OldLabelName = companyOptionsViewModel.SelectedItemDescriptionEntity.DescriptionOLD;  // MIG-417
                 vm.DescriptionsEntities = new ObservableCollection<Entities.InvItemDescriptionEntity>(companyOptionsViewModel.ItemDescriptionDropdownEntities.Where(x => x.LabelValue == companyOptionsViewModel.SelectedItemDescriptionEntity.Description).ToList());
                 vm.BlankRowForFieldTypeDetails();
@@ -148,7 +149,7 @@ namespace Palladium.Views.ControlPanel
                     // duplicated.
                     for (int i = companyOptionsViewModel.ItemDescriptionDropdownEntities.Count - 1; 0 <= i; i--)
                     {
-                        if (companyOptionsViewModel.ItemDescriptionDropdownEntities[i].LabelValue == vm.LabelName)
+                        if (companyOptionsViewModel.ItemDescriptionDropdownEntities[i].LabelValue == vm.LabelName || companyOptionsViewModel.ItemDescriptionDropdownEntities[i].LabelValue == originalLabelName)
                         {
                             companyOptionsViewModel.ItemDescriptionDropdownEntities.Remove(companyOptionsViewModel.ItemDescriptionDropdownEntities[i]);
                         }
