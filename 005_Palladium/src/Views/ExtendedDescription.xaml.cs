@@ -42,7 +42,7 @@ namespace Palladium.Views
             // Only OK writes the edited HTML back; cancel leaves the original description
             // untouched.
             if (isOk)
-                _extendedDescriptionViewModel.Description = richEditControl1.HtmlText;
+                _extendedDescriptionViewModel.Description = _extendedDescriptionViewModel.HTMLFormat == "Preview" ? richEditControl1.Text : richEditControl1.HtmlText;
 
             DialogResult = isOk;
             Close();
