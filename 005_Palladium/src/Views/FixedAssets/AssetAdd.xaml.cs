@@ -142,7 +142,12 @@ namespace Palladium.Views.FixedAssets
             // than emptied.
             if (imgnavigator.MultipleImageValue.Count > 0)
             {
-                // With images present but a null collection on the view model, nothing is copied.
+                // With images present but a null collection on the view model, an empty collection
+                // is created first.
+                if (_assetViewModel.AssetImages == null)
+                {
+                    _assetViewModel.AssetImages = new System.Collections.ObjectModel.ObservableCollection<AssetImgEntity>();
+                }
                 if( _assetViewModel.AssetImages != null)
                 {
 
