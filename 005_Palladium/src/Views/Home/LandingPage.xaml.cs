@@ -806,7 +806,7 @@ namespace Palladium.Views.Home
             {
                 // On a terminal, the result of this network check decides whether company
                 // switching is skipped.
-                if (SystemVariables.IsTerminal && CommonFunctions.CheckNet())
+                if (SystemVariables.IsTerminal && !CommonFunctions.CheckNet())
                     return;
 
                 this.CloseAllForms();
