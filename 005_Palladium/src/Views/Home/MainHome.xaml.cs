@@ -313,8 +313,9 @@ namespace Palladium.Views.Home
         }
 
         /// <summary>
-        /// Replaces the scheduler's own appointment editor with the app's dialogs. It is cancelled
-        /// only after the dialog closes, and then the calendar and counts are reloaded.
+        /// Replaces the scheduler's own appointment editor with the app's dialogs. For an existing
+        /// appointment it is cancelled before the activity is loaded; for a new one only after the
+        /// dialog closes. Then the calendar and counts are reloaded.
         /// </summary>
         private async void scheduler_AppointmentWindowShowing(object sender, DevExpress.Xpf.Scheduling.AppointmentWindowShowingEventArgs e)
         {
@@ -325,6 +326,8 @@ namespace Palladium.Views.Home
                 if (scheduler.SelectedAppointments != null && scheduler.SelectedAppointments.Count() > 0 && scheduler.SelectedAppointments[0].Id != null)
                 {
                     CRMCalendarViewModel cRMCalendarVM = new CRMCalendarViewModel();
+                    e.Cancel = true;
+                    e.Handled = true;
                     // Requires the appointment Id to be convertible to Int64.
                     var appointments = await cRMCalendarVM.GetActivityActionsByID(Convert.ToInt64(scheduler.SelectedAppointments[0].Id));
 
