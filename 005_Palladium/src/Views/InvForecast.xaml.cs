@@ -44,9 +44,9 @@ namespace Palladium.Views
                 {
                     flag13 = true;
                 }
-                // The row is taken from the focused row handle, which is used as an index into the
-                // view model's list.
-                int i = forecastgrid.FocusedRowHandle;
+                // The row is taken from the focused row handle, which is converted to an index into
+                // the view model's list.
+                int i = InvFCGrid.GetListIndexByRowHandle(forecastgrid.FocusedRowHandle);
                 if (((DevExpress.Xpf.Grid.CellValueEventArgs)e).Column.FieldName == "AdjustedDisplayDaily")
                 {
                     // The value is rounded to 2 places first, so a value such as -0.004 counts as
@@ -81,11 +81,11 @@ namespace Palladium.Views
                     flag16 = false;
                     return;
                 }
-                // Minimum = daily × lead time × ((1 + SafetyFactorPer) / 100). For example, 2 × 10
-                // × ((1 + 9) / 100) = 2.
+                // Minimum = daily × lead time × (1 + SafetyFactorPer / 100). For example, 2 × 10
+                // × (1 + 9 / 100) = 21.8.
                 if (!flag13)
                     _invForecastViewModel.LoadForecastingGridData[i].DisplayNewMinimunLevel =
-                      (_invForecastViewModel.LoadForecastingGridData[i].AdjustedDisplayDaily * _invForecastViewModel.LoadForecastingGridData[i].OrderLeadTime) * ((1 + _invForecastViewModel.LoadForecastingGridData[i].SafetyFactorPer) / 100);
+                      (_invForecastViewModel.LoadForecastingGridData[i].AdjustedDisplayDaily * _invForecastViewModel.LoadForecastingGridData[i].OrderLeadTime) * (1 + _invForecastViewModel.LoadForecastingGridData[i].SafetyFactorPer / 100);
                 else
                     flag13 = false;
 
