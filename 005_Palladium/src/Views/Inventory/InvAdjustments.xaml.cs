@@ -149,11 +149,19 @@ namespace Palladium.Views.Inventory
         }
 
         /// <summary>
-        /// Handlers are detached before the discard prompt, so if the user chooses No and the close
-        /// is cancelled, the window stays open with its view-model events no longer wired.
+        /// The discard prompt runs before handlers are detached, so if the user chooses No and the
+        /// close is cancelled, the window stays open with its view-model events still wired.
         /// </summary>
         protected override void OnClosing(CancelEventArgs e)
         {
+            // Close is cancelled only when CloseForm returns false, which happens only when the
+            // user answers No to the discard prompt.
+            if (!CloseForm())
+            {
+                e.Cancel = true;
+                base.OnClosing(e);
+                return;
+            }
             _invAdjustmentsViewModel.EventCloseForm -= InvAdjustments_EventCloseForm;
             _invAdjustmentsViewModel.EventOpenFileBrowserForm -= InvAdjustments_EventOpenFileBrowserForm;
             _invAdjustmentsViewModel.EventSetCursor -= InvAdjustmentsViewModel_EventSetCursor;
@@ -167,9 +175,7 @@ namespace Palladium.Views.Inventory
             _invAdjustmentsViewModel.EventGridLastrowFocus -= InvAdjustmentsViewModel_EventGridLastrowFocus;
             _invAdjustmentsViewModel.EventOpenSerialNumbers -= InvAdjustmentsViewModel_EventOpenSerialNumbers;
 
-            // Close is cancelled only when CloseForm returns false, which happens only when the
-            // user answers No to the discard prompt.
-            e.Cancel = CloseForm()?false:true;
+            e.Cancel = false;
             base.OnClosing(e);
             
         }
