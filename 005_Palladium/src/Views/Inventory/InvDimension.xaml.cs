@@ -100,9 +100,11 @@ namespace Palladium.Views.Inventory
             // The count guard stops an index into an empty list when the visibility box changes.
             if (e.Column.FieldName == "IsVisible" && _invDimensionViewModel.InvLineDimensionEntities != null && _invDimensionViewModel.InvLineDimensionEntities.Count > 0)
             {
-                // A visible line is made read-only; the focused row handle is used as a list
-                // index, so it must map to a real line.
-                _invDimensionViewModel.InvLineDimensionEntities[InvLineDimensionData.FocusedRowHandle].IsReadOnly = _invDimensionViewModel.InvLineDimensionEntities[InvLineDimensionData.FocusedRowHandle].IsVisible;
+                // A visible line is made read-only; the edited row handle is mapped to a list
+                // index, which must refer to a real line.
+                int listIndex = InvLineDimensionGrid.GetListIndexByRowHandle(e.RowHandle);
+                if (listIndex >= 0 && listIndex < _invDimensionViewModel.InvLineDimensionEntities.Count)
+                    _invDimensionViewModel.InvLineDimensionEntities[listIndex].IsReadOnly = _invDimensionViewModel.InvLineDimensionEntities[listIndex].IsVisible;
             }
             // After every cell edit the grid tops up its blank line and the state is rechecked.
             _invDimensionViewModel.ValidateGridAddNewIfNeeded();
