@@ -45,9 +45,13 @@ namespace Palladium.Views
         {
             try
             {
-                // The focused row handle is used directly as an index into the data, which holds
-                // only while grid order matches collection order.
-                int rowHandle = GridInvUpdateCost.FocusedRowHandle;
+                // The edited row's item is located in the data, so grid sorting or filtering
+                // does not change which item is read and written.
+                int rowHandle = _invCostUpdaterViewModel.InvCostUpdaterData.Cast<object>().ToList().IndexOf(e.Row);
+                if (rowHandle < 0)
+                {
+                    return;
+                }
                 decimal unitCost = _invCostUpdaterViewModel.InvCostUpdaterData.ElementAt(rowHandle).NewBuy;
                 if (unitCost < 0)
                 {
