@@ -27,6 +27,10 @@ namespace Palladium.Views
         /// handler adjusts it by one per transition rather than recounting.
         /// </summary>
         int _outstandingMandatoryFields;
+        /// <summary>
+        /// Names of date fields currently counted as filled, so each date field moves the count once.
+        /// </summary>
+        HashSet<string> _filledDateFields = new HashSet<string>();
         public string MandatoryMessage = "This is mandatory field.";
 
         public MandatoryFields(List<MandatoryFieldsDetail> mandatoryFieldsDetailList)
@@ -93,7 +97,7 @@ namespace Palladium.Views
                     optFieldsDatePicker.SetValue(Grid.ColumnProperty, 1);
                     optFieldsDatePicker.SetValue(Grid.RowProperty, i);
                     // Starts the picker on PL_MinDate instead of null, so the date handler can
-                    // treat "still equal to the stored value" as unfilled.
+                    // treat the minimum date as unfilled.
                     optFieldsDatePicker.EditValue = SystemVariables.PL_MinDate; //It prevents setting date to null when entering minimum date.
                     optFieldsDatePicker.Margin = new Thickness(5, 3, 0, 3);
                     optFieldsDatePicker.Mask = "D";
@@ -160,8 +164,8 @@ namespace Palladium.Views
                         break;
                     }
                 }
-                //If there was no text in optFieldTextBox earlier and the user types in 1 char
-                if (optFieldTextBox.Text.Length == 1)
+                //If there was no text in optFieldTextBox earlier and the user types or pastes text
+                if (optFieldTextBox.Text.Length > 0)
                 {
                     if (mandatoryFieldsDetail.ControlValue == null || mandatoryFieldsDetail.ControlValue == string.Empty)
                         _outstandingMandatoryFields--;
@@ -192,36 +196,28 @@ namespace Palladium.Views
             {
                 DateEdit optFieldsDatePicker = (DateEdit)sender;
 
-                // If no detail matches, the baseline stays DateTime's default value.
-                DateTime dtMinDate = new DateTime();
+                // A cleared editor or the displayed minimum date counts as unfilled.
+                DateTime dtMinDate = Convert.ToDateTime(SystemVariables.PL_MinDate);
+                bool isFilled = optFieldsDatePicker.EditValue != null && Convert.ToDateTime(optFieldsDatePicker.EditValue) != dtMinDate;
+                bool wasFilled = _filledDateFields.Contains(optFieldsDatePicker.Name);
 
-                for (int i = 0; i < _mandatoryFieldsDetailList.Count; i++)
-                {
-                    if (_mandatoryFieldsDetailList[i].ControlName == optFieldsDatePicker.Name)
-                    {
-                        // The baseline is the value currently stored, which is updated below on
-                        // every change, so it is the previous value rather than a fixed minimum.
-                        dtMinDate = Convert.ToDateTime(_mandatoryFieldsDetailList[i].ControlValue);
-                        break;
-                    }
-                }
-
-                // Any change to a different date decrements, and setting it back to the previous
-                // value increments, so repeated changes move the count by one each time.
-                if (Convert.ToDateTime(optFieldsDatePicker.EditValue) != dtMinDate)
+                // The count moves only when the field changes between unfilled and filled.
+                if (isFilled && !wasFilled)
                 {
                     _outstandingMandatoryFields--;
+                    _filledDateFields.Add(optFieldsDatePicker.Name);
                 }
-                else
+                else if (!isFilled && wasFilled)
                 {
                     _outstandingMandatoryFields++;
+                    _filledDateFields.Remove(optFieldsDatePicker.Name);
                 }
 
                 for (int i = 0; i < _mandatoryFieldsDetailList.Count; i++)
                 {
                     if (_mandatoryFieldsDetailList[i].ControlName == optFieldsDatePicker.Name)
                     {
-                        _mandatoryFieldsDetailList[i].ControlValue = optFieldsDatePicker.EditValue.ToString();
+                        _mandatoryFieldsDetailList[i].ControlValue = optFieldsDatePicker.EditValue != null ? optFieldsDatePicker.EditValue.ToString() : null;
                         break;
                     }
                 }
@@ -255,11 +251,10 @@ namespace Palladium.Views
 
                 bool validComboBoxValue = false;      // check if text in box is valid
 
-                // Comparison uses the lowercased, trimmed text against items as stored, so only
-                // items already in lowercase can match.
+                // Comparison uses the lowercased, trimmed text against the lowercased items.
                 foreach (string cbItem in mandatoryFieldsDetail.ControlComboBoxItems)
                 {
-                    if (optFieldsComboBox.Text.Trim().ToLower() == cbItem)
+                    if (optFieldsComboBox.Text.Trim().ToLower() == cbItem.ToLower())
                     {
                         validComboBoxValue = true;
                         break;
@@ -268,9 +263,9 @@ namespace Palladium.Views
 
                 if (validComboBoxValue)
                 {
-                    // Decrements only when the stored SelectedIndex is 0 and never drops below
-                    // zero; the stored index is overwritten just below.
-                    if (optFieldsComboBox.SelectedIndex > -1 && mandatoryFieldsDetail.SelectedIndex == 0)
+                    // Decrements only when no value was stored before and never drops below
+                    // zero; the stored value is overwritten just below.
+                    if (optFieldsComboBox.SelectedIndex > -1 && string.IsNullOrEmpty(mandatoryFieldsDetail.ControlValue))
                     {
                         _outstandingMandatoryFields = _outstandingMandatoryFields > 0 ? _outstandingMandatoryFields - 1 : _outstandingMandatoryFields;
                     }
