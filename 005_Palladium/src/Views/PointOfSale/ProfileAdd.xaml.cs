@@ -269,7 +269,7 @@ namespace Palladium.Views.PointOfSale
         
         private void FontColor_EditValueChanged(object sender, EditValueChangedEventArgs e)
         {
-            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock)))
+            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock) && (control.Child as Grid)?.Children.Count > 1))
             {
                 (((((Border)control).Child as Grid).Children[1]) as TextBlock).Foreground = new SolidColorBrush(cmbFontColor.Color);
             }
@@ -1081,7 +1081,7 @@ namespace Palladium.Views.PointOfSale
             else
             {
                 _profileViewModel.FontSize = fontSize;
-                foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock)))
+                foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock) && (control.Child as Grid)?.Children.Count > 1))
                 {
                     (((((Border)control).Child as Grid).Children[1]) as TextBlock).FontSize = fontSize;
                 }
@@ -1090,7 +1090,7 @@ namespace Palladium.Views.PointOfSale
         private void cmbFontSize_SelectedIndexChanged(object sender, System.Windows.RoutedEventArgs e)
         {
             _profileViewModel.FontSize = Convert.ToInt32(cmbFontSize.Text);
-            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock)))
+            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock) && (control.Child as Grid)?.Children.Count > 1))
             {
                 (((((Border)control).Child as Grid).Children[1]) as TextBlock).FontSize = Convert.ToInt32(cmbFontSize.Text);
             }
@@ -1165,6 +1165,10 @@ namespace Palladium.Views.PointOfSale
         private void Delete_Button_Click(object sender, RoutedEventArgs e)
         {
             Border border = SelectedBorder;
+            if (border == null)
+            {
+                return;
+            }
             // The tile's content is cleared and its spans are reset before the selection box is
             // checked. A click-sized box still leaves the cell emptied.
             Grid stackPanel = new Grid();
@@ -1412,7 +1416,7 @@ namespace Palladium.Views.PointOfSale
         private void cmbFontFamily_EditValueChanged(object sender, EditValueChangedEventArgs e)
         {
             _profileViewModel.FontFamily = cmbFontFamily.Text;
-            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock)))
+            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock) && (control.Child as Grid)?.Children.Count > 1))
             {
                 (((((Border)control).Child as Grid).Children[1]) as TextBlock).FontFamily = new FontFamily(cmbFontFamily.Text);
             }
@@ -1420,7 +1424,7 @@ namespace Palladium.Views.PointOfSale
         private void cmbFontFamily_SelectedIndexChanged(object sender, System.Windows.RoutedEventArgs e)
         {
             _profileViewModel.FontFamily = cmbFontFamily.Text;
-            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock)))
+            foreach (Border control in _profileViewModel.butonList.OfType<Border>().Where(control => control.Child != null && control.Child.GetType() != typeof(TextBlock) && (control.Child as Grid)?.Children.Count > 1))
             {
                 (((((Border)control).Child as Grid).Children[1]) as TextBlock).FontFamily = new FontFamily(cmbFontFamily.Text);
             }
