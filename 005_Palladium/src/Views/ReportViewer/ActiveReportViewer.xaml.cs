@@ -199,7 +199,7 @@ namespace Palladium.Views.ReportViewer
             {
                 ((SalesPersonsViewModel)vwModel).IsFromRedo = true;
             }
-            ((Window)ObjParentForm).ShowDialog();
+            (ObjParentForm as Window)?.ShowDialog();
 
 
         }
