@@ -317,12 +317,9 @@ namespace Palladium.Views
 
                     if (this._splitPaymentsViewModel._splitPaymentTransactionType == ARSalesType.Refund)
                     {
-                        // For a refund OK is only ever switched on, once anything positive is
-                        // tendered. It is not switched back off here.
-                        if (txtTenderVal > 0)
-                        {
-                            this._splitPaymentsViewModel.IsOkButtonEnabled = true;
-                        }
+                        // For a refund OK is enabled only while anything positive is
+                        // tendered.
+                        this._splitPaymentsViewModel.IsOkButtonEnabled = txtTenderVal > 0;
                     }
                     else if (this._splitPaymentsViewModel.IsLayBy)
                     {
@@ -682,7 +679,7 @@ namespace Palladium.Views
                         }
                         else
                         {
-                            _OrderTotal += childTenderType.MethodAmount;
+                            _OrderTotal += this._splitPaymentsViewModel.IsForeignCustomer ? Math.Round(childTenderType.MethodAmount / this._splitPaymentsViewModel.ExchangeRate, 2) : childTenderType.MethodAmount;
                         }
                     }
                 }
@@ -716,7 +713,7 @@ namespace Palladium.Views
                     }
                     else
                     {
-                        _OrderTotal += childTenderType.MethodAmount;
+                        _OrderTotal += this._splitPaymentsViewModel.IsForeignCustomer ? Math.Round(childTenderType.MethodAmount / this._splitPaymentsViewModel.ExchangeRate, 2) : childTenderType.MethodAmount;
                     }
                 }
             }
