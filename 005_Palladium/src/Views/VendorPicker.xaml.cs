@@ -42,6 +42,8 @@ namespace Palladium.Views
             _vendorPickViewModel.IsBPToolsMode = IsBPToolsMode;
 
             DataContext = _vendorPickViewModel;
+            _vendorPickViewModel.EventPickVendorForm += _vendorPickViewModel_EventPickVendorForm;
+            _vendorPickViewModel.EventOpenAdvanceVendorSearchPickerForm += _vendorPickViewModel_EventOpenAdvanceVendorSearchPickerForm;
             if (_vendorsImportExportViewModel != null)
             {
                 _vendorsImportExportViewModel.EventUpdateProgressStatus += VendorImportExportViewModel_EventUpdateProgressStatus;
