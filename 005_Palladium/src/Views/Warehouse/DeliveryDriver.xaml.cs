@@ -34,6 +34,12 @@ namespace Palladium.Views.Warehouse
             _deliveryViewModel.eventOpenMandatoryFieldsForm += new DeliveryViewModel.dlgtOpenMandatoryFieldsForm(DeliveryViewModel_eventOpenMandatoryFieldsForm);
             _deliveryViewModel.eventCloseAddForm += new DeliveryViewModel.dlgtCloseAddForm(DeliveryViewModel_eventCloseAddForm);
             Loaded += WindowLoaded;
+            Closed += (s, e) =>
+            {
+                _deliveryViewModel.eventOpenServiceTypeForm -= DeliveryViewModel_eventOpenServiceTypeForm;
+                _deliveryViewModel.eventOpenMandatoryFieldsForm -= DeliveryViewModel_eventOpenMandatoryFieldsForm;
+                _deliveryViewModel.eventCloseAddForm -= DeliveryViewModel_eventCloseAddForm;
+            };
         }
         #endregion
 
