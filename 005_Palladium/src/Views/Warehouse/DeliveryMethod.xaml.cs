@@ -117,7 +117,7 @@ namespace Palladium.Views.Warehouse
             {
                 _deliveryMethodsViewModel.SelectedInventoryItemEntity.PartNumber = inventoryPickerViewModel.PickedPartNumber;
                 _deliveryMethodsViewModel.SelectedInventoryItemEntity.Description = inventoryPickerViewModel.PickedPartDescription;
-                _deliveryMethodsViewModel.SelectedInventoryItemEntity.MinCharge = inventoryPickerViewModel.SumAvail;
+                _deliveryMethodsViewModel.SelectedInventoryItemEntity.MinCharge = Convert.ToDecimal(inventoryPickerViewModel.SelectedInventoryItem.MinCharge);
                 InventoryTableView.MoveLastRow();
                 if (_deliveryMethodsViewModel.InventoryItemsEntities.LastOrDefault().PartNumber.Length != 0)
                 {
