@@ -28,13 +28,18 @@ namespace Palladium.Views.Warehouse
             {
                 btnOk.Command = _deliveryRoutesViewModel.SaveDeliveryRouteCommand;
             }
-            // The three handlers subscribed here are not all removed. The close handler removes
-            // only the service-type and mandatory-field handlers, so eventCloseAddForm keeps a
-            // reference to this window afterwards.
+            // The three handlers subscribed here are all removed when the window closes,
+            // however it is closed, so the shared view model keeps no reference to this window.
             _deliveryRoutesViewModel.eventOpenServiceTypeForm += new DeliveryRoutesViewModel.dlgtOpenServiceTypeForm(DeliveryRoutesViewModel_eventOpenServiceTypeForm);
             _deliveryRoutesViewModel.eventOpenMandatoryFieldsForm += new DeliveryRoutesViewModel.dlgtOpenMandatoryFieldsForm(DeliveryRoutesViewModel_eventOpenMandatoryFieldsForm);
             _deliveryRoutesViewModel.eventCloseAddForm += new DeliveryRoutesViewModel.dlgtCloseAddForm(DeliveryRoutesViewModel_eventCloseAddForm);
             Loaded += new RoutedEventHandler(WindowLoaded);
+            Closed += (sender, e) =>
+            {
+                _deliveryRoutesViewModel.eventOpenServiceTypeForm -= new DeliveryRoutesViewModel.dlgtOpenServiceTypeForm(DeliveryRoutesViewModel_eventOpenServiceTypeForm);
+                _deliveryRoutesViewModel.eventOpenMandatoryFieldsForm -= new DeliveryRoutesViewModel.dlgtOpenMandatoryFieldsForm(DeliveryRoutesViewModel_eventOpenMandatoryFieldsForm);
+                _deliveryRoutesViewModel.eventCloseAddForm -= new DeliveryRoutesViewModel.dlgtCloseAddForm(DeliveryRoutesViewModel_eventCloseAddForm);
+            };
 
         }
         void DeliveryRoutesViewModel_eventOpenServiceTypeForm()
