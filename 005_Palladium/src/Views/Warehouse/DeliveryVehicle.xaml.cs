@@ -1,4 +1,5 @@
 using Palladium.ViewModels;
+using System;
 using System.Collections.Generic;
 using System.Windows;
 using System.Windows.Controls;
@@ -33,13 +34,20 @@ namespace Palladium.Views.Warehouse
                 btnOk.Command = _deliveryVehiclesViewModel.SaveDeliveryVehicleCommand;
             }
 
-            // These handlers stay attached until the view model raises eventCloseAddForm, so each
-            // dialog opened adds one more set.
+            // These handlers stay attached until this window closes, however it is closed.
             _deliveryVehiclesViewModel.eventOpenServiceTypeForm += new DeliveryVehiclesViewModel.dlgtOpenServiceTypeForm(DeliveryVehiclesViewModel_eventOpenServiceTypeForm);
             _deliveryVehiclesViewModel.eventOpenMandatoryFieldsForm += new DeliveryVehiclesViewModel.dlgtOpenMandatoryFieldsForm(DeliveryVehiclesViewModel_eventOpenMandatoryFieldsForm);
             _deliveryVehiclesViewModel.eventCloseAddForm += new DeliveryVehiclesViewModel.dlgtCloseAddForm(DeliveryVehiclesViewModel_eventCloseAddForm);
 
             this.Loaded += new RoutedEventHandler(WindowLoaded);
+            this.Closed += new EventHandler(DeliveryVehicle_Closed);
+        }
+
+        private void DeliveryVehicle_Closed(object sender, EventArgs e)
+        {
+            _deliveryVehiclesViewModel.eventOpenServiceTypeForm -= new DeliveryVehiclesViewModel.dlgtOpenServiceTypeForm(DeliveryVehiclesViewModel_eventOpenServiceTypeForm);
+            _deliveryVehiclesViewModel.eventOpenMandatoryFieldsForm -= new DeliveryVehiclesViewModel.dlgtOpenMandatoryFieldsForm(DeliveryVehiclesViewModel_eventOpenMandatoryFieldsForm);
+            _deliveryVehiclesViewModel.eventCloseAddForm -= new DeliveryVehiclesViewModel.dlgtCloseAddForm(DeliveryVehiclesViewModel_eventCloseAddForm);
         }
 
         private void DeliveryVehiclesViewModel_eventOpenServiceTypeForm()
@@ -70,8 +78,7 @@ namespace Palladium.Views.Warehouse
         }
 
         /// <summary>
-        /// Only the first two events are removed here, so this form stays subscribed to
-        /// eventCloseAddForm.
+        /// Only the first two events are removed here; the Closed handler removes all three.
         /// </summary>
         private void DeliveryVehiclesViewModel_eventCloseAddForm()
         {
