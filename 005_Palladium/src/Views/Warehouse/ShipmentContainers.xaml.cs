@@ -279,11 +279,20 @@ namespace Palladium.Views.Warehouse
         }
 
         /// <summary>
-        /// The view model's handlers are detached first, and then the close may still be cancelled
-        /// by CloseForm.
+        /// CloseForm may cancel the close first; the view model's handlers are detached only when
+        /// the close goes ahead.
         /// </summary>
         protected override void OnClosing(CancelEventArgs e)
         {
+            // The close is cancelled when CloseForm returns false, that is, when the user declines
+            // to discard.
+            e.Cancel = !CloseForm();
+            if (e.Cancel)
+            {
+                base.OnClosing(e);
+                return;
+            }
+
             _shipmentContainersViewModel.EventOpenFormSetupForm -= ShipmentContainersViewModel_EventOpenFormSetupForm;
             _shipmentContainersViewModel.EventOpenUserEnteredForm -= ShipmentContainersViewModel_EventOpenUserEnteredForm;
             _shipmentContainersViewModel.EventOpenContainerPickerForm -= ShipmentContainersViewModel_EventOpenContainerPickerForm;
@@ -298,9 +307,6 @@ namespace Palladium.Views.Warehouse
             _shipmentContainersViewModel.EventGetIndexOfCell -= ShipmentContainersViewMode_EventGetIndexOfCell;
             _shipmentContainersViewModel.EventOpenAddDocumentPickerForm -= ShipmentContainersViewMode_EventOpenAddDocumentPickerForm;
 
-            // The close is cancelled when CloseForm returns false, that is, when the user declines
-            // to discard.
-            e.Cancel = !CloseForm();
             base.OnClosing(e);
         }
 
