@@ -250,7 +250,7 @@ namespace Palladium.Views.Workshop
 
                             default:
                                 _serviceableItemsViewModel.ItemTypeFieldControl.IsVisibleTextBox = true;
-                                _serviceableItemsViewModel.ItemTypeFieldControl.Name = fieldEntity.Description.Replace(" ", string.Empty);
+                                _serviceableItemsViewModel.ItemTypeFieldControl.Name = Convert.ToString(fieldEntity.Description).Contains(" ") ? Convert.ToString(char.IsNumber(fieldEntity.Description.Trim()[0]) ? "_" + fieldEntity.Description : fieldEntity.Description).Replace(" ", string.Empty) : Convert.ToString("_" + fieldEntity.Description).Trim();
                                 break;
                         }
 
