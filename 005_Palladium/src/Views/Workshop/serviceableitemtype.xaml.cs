@@ -83,7 +83,7 @@ namespace Palladium.Views.Workshop
                     listedItems = listedItems.Substring(0, listedItems.Length - 2);
                 }
                 _serviceableItemsTypesViewModel.SelectedServiceableItemTypeOptField.ItemList = listedItems.Trim();
-                _serviceableItemsTypesViewModel.SelectedServiceableItemTypeOptField.ItemListForComboEntities = addItemListPickerViewModel.ItemListEntities;
+                _serviceableItemsTypesViewModel.SelectedServiceableItemTypeOptField.ItemListForComboEntities = new System.Collections.ObjectModel.ObservableCollection<ItemListEntity>(addItemListPickerViewModel.ItemListEntities);
                 // Ensures a blank row exists before the focused row handle is computed.
                 _serviceableItemsTypesViewModel.BlankRowForFieldTypeDetails(false);
                 // Moves focus past the existing rows so entry resumes on the FieldType column of
