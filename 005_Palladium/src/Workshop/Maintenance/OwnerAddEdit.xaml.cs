@@ -13,7 +13,7 @@ namespace Palladium.Workshop.Maintenance
 
         /// <summary>
         /// Shares the list screen's view model, so edits made here are visible there. Its three
-        /// event subscriptions are never removed when the form closes.
+        /// event subscriptions are removed when the form closes.
         /// </summary>
         public OwnerAddEdit(OwnersViewModel ownersViewModel)
         {
@@ -23,6 +23,12 @@ namespace Palladium.Workshop.Maintenance
             _ownersViewModel.EventOpenProvinceForm += _ownersViewModel_EventOpenProvinceForm;
             _ownersViewModel.EventOpenGoogleMapForm += _ownersViewModel_EventOpenGoogleMapForm;
             this.DataContext = _ownersViewModel;
+            this.Closed += (s, e) =>
+            {
+                _ownersViewModel.EventCloseAddEditForm -= _ownersViewModel_EventCloseAddEditForm;
+                _ownersViewModel.EventOpenProvinceForm -= _ownersViewModel_EventOpenProvinceForm;
+                _ownersViewModel.EventOpenGoogleMapForm -= _ownersViewModel_EventOpenGoogleMapForm;
+            };
         }
 
         /// <summary>

@@ -22,8 +22,8 @@ namespace Palladium.Workshop.Maintenance
 
         private void _ownersViewModel_EventOpenAddEditOwnerForm()
         {
-            // A new form subscribes to the same view model every time, so handlers from earlier
-            // forms stay attached.
+            // A new form subscribes to the same view model every time and unsubscribes when it
+            // closes.
             var ownerAddEdit = new OwnerAddEdit(_ownersViewModel);
             ownerAddEdit.ShowDialog();
         }
