@@ -47,7 +47,7 @@ namespace Palladium.Themes.Helper
         }
 
         //Tile IsSelected
-        public static readonly DependencyProperty IsSelectedDataProperty = DependencyProperty.Register(nameof(IsSelected), typeof(bool), typeof(CustomTile), new PropertyMetadata(null));
+        public static readonly DependencyProperty IsSelectedDataProperty = DependencyProperty.Register(nameof(IsSelected), typeof(bool), typeof(CustomTile), new PropertyMetadata(false));
         /// <summary>
         /// Selection state exposed as a dependency property, so styles and triggers can react to
         /// it.
@@ -58,7 +58,7 @@ namespace Palladium.Themes.Helper
         }
 
         // Style path to show the path of icon specified in path
-        public static readonly DependencyProperty PathStyleForIconProperty = DependencyProperty.Register(nameof(PathStyleForIcon), typeof(StreamGeometry), typeof(CustomTile), new PropertyMetadata(null));
+        public static readonly DependencyProperty PathStyleForIconProperty = DependencyProperty.Register(nameof(PathStyleForIcon), typeof(Geometry), typeof(CustomTile), new PropertyMetadata(null));
         /// <summary>
         /// Geometry for the icon path drawn by the tile template. It is null until set.
         /// </summary>
