@@ -28,7 +28,7 @@ namespace Palladium.Themes.Helper
             if (string.IsNullOrWhiteSpace(key))
                 return default(T);
             var app = Application.Current;
-            return (T)app.Resources.MergedDictionaries.Where(dictionary => dictionary.Contains(key)).Select(x => x[key]).FirstOrDefault();
+            return (T)(app.Resources.MergedDictionaries.Where(dictionary => dictionary.Contains(key)).Select(x => x[key]).FirstOrDefault() ?? default(T));
         }
 
         /// <summary>
