@@ -12,7 +12,7 @@ namespace RennoLia
     /// bound views refresh. The data methods still read and write tblDimensionProfiles objects, not
     /// this type.
     /// </summary>
-    public class tblDimensionProfilesN
+    public class tblDimensionProfilesN : INotifyPropertyChanged
     {
 
         private string _strDimProCode;
