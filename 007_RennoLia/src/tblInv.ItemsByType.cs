@@ -494,7 +494,7 @@ namespace RennoLia
                     cmd.Parameters.Add(new SqlParameter("@SNLotTrack", bitIsSNLotTrack));
                     cmd.Parameters.Add(new SqlParameter("@ColumnName", columnName));
 
-                    cmd.CommandTimeout = con.ConnectionTimeout;
+                    cmd.CommandTimeout = Math.Max(cmd.CommandTimeout, con.ConnectionTimeout);
 
                     using (SqlDataReader dr = cmd.ExecuteReader())
                     {
@@ -570,7 +570,7 @@ namespace RennoLia
                     cmd.Parameters.Add(new SqlParameter("@SNLotTrack", bitIsSNLotTrack));
                     cmd.Parameters.Add(new SqlParameter("@ColumnName", columnName));
 
-                    cmd.CommandTimeout = con.ConnectionTimeout;
+                    cmd.CommandTimeout = Math.Max(cmd.CommandTimeout, con.ConnectionTimeout);
 
                     using (SqlDataReader dr = cmd.ExecuteReader())
                     {
