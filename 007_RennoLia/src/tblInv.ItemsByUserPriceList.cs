@@ -494,7 +494,7 @@ namespace RennoLia
                     cmd.Parameters.Add(new SqlParameter("@SNLotTrack", bitIsSNLotTrack));
                     cmd.Parameters.Add(new SqlParameter("@ColumnName", columnName)); 
 
-                    cmd.CommandTimeout = cnn.ConnectionTimeout;
+                    cmd.CommandTimeout = System.Math.Max(cmd.CommandTimeout, cnn.ConnectionTimeout);
 
                     using (SqlDataReader dr = cmd.ExecuteReader())
                     {
@@ -579,7 +579,7 @@ namespace RennoLia
                     // The column name is sent as a plain parameter value.
                     cmd.Parameters.Add(new SqlParameter("@ColumnName", columnName));
 
-                    cmd.CommandTimeout = cnn.ConnectionTimeout;
+                    cmd.CommandTimeout = System.Math.Max(cmd.CommandTimeout, cnn.ConnectionTimeout);
 
                     using (SqlDataReader dr = cmd.ExecuteReader())
                     {
