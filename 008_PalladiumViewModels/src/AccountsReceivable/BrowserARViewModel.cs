@@ -1751,7 +1751,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
-                throw;
             }
         }
 
@@ -1823,9 +1822,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     DisplayClientNotesBrowserAREntities.Add(displayClientNotesBrowserAREntity);
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-                throw;
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -1905,14 +1904,14 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 var customers = await _browserARDB.GetAgeAnalysisData(CustomerNumber, 3, SystemVariables.PL_LYEnded, dateToCheckAllDue, isParameterAvailable);
                 var custTransEntities = new ObservableCollection<CustTransEntity>(customers);
-                // An empty result returns before the grid is cleared, so the rows already shown
-                // stay in place.
+                // The grid is cleared first, so an empty result leaves it empty.
+                if (AgeEnalysisEntities != null)
+                {
+                    AgeEnalysisEntities.Clear();
+                }
+
                 if (custTransEntities != null && custTransEntities.Count > 0)
                 {
-                    if (AgeEnalysisEntities != null)
-                    {
-                        AgeEnalysisEntities.Clear();
-                    }
 
                     foreach (var custTransEntity in custTransEntities)
                     {
@@ -2593,7 +2592,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         _paymentPlan.InstallmentAmount = _paymentPlan.InstallmentAmount;
                         _paymentPlan.LastInstallment = _paymentPlan.LastInstallment;
                         _paymentPlan.FcPrtn = _paymentPlan.FcPrtn;
-                        _paymentPlan.FcLastPrtn = _paymentPlan.FcPrtn;
+                        _paymentPlan.FcLastPrtn = _paymentPlan.FcLastPrtn;
                     }
                     else
                     {
@@ -2603,7 +2602,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         _paymentPlan.InstallmentAmount = _paymentPlan.InstallmentAmountF;
                         _paymentPlan.LastInstallment = _paymentPlan.LastInstallmentF;
                         _paymentPlan.FcPrtn = _paymentPlan.FcPrtnF;
-                        _paymentPlan.FcLastPrtn = _paymentPlan.FcPrtnF;
+                        _paymentPlan.FcLastPrtn = _paymentPlan.FcLastPrtnF;
                     }
 
                 _paymentPlan.InterestRate = _paymentPlan.InterestRate;
@@ -2666,6 +2665,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 hpEnquiryEntity.EarlySettlement = hpEnquiryEntity.Balance - hpEnquiryEntity.AvailableDiscount;
                 HPEnquiryEntities.Add(hpEnquiryEntity);
             }
+
+            AmountDueText = Convert.ToString(await HPGetAmountDue());
         }
 
         /// <summary>
@@ -2749,10 +2750,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
 
                     IsEnabledPrintContractBtn = true;
-                    // The schedule load is not awaited, so the amount due can be worked out from
-                    // the plan loaded for the previous contract.
+                    // The schedule load works out the amount due once the plan for this contract
+                    // has been loaded.
                     AddISContractToGrid(SelectedHPContract);
-                    AmountDueText = Convert.ToString(await HPGetAmountDue());
                 }
             }
             catch (Exception ex)
@@ -3580,11 +3580,18 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             else
             {
-                CRMActivityDB crmActivityDB = new CRMActivityDB();
-                var count = await crmActivityDB.GetCRMCustomerDetails(custName);
-                // A count of "0" shows the plain label. Otherwise the count is shown in brackets.
-                CRMLabel = count == "0" ? "CRM" : "CRM (" + count + ")";
-                IsCRMEnabled = true;
+                try
+                {
+                    CRMActivityDB crmActivityDB = new CRMActivityDB();
+                    var count = await crmActivityDB.GetCRMCustomerDetails(custName);
+                    // A count of "0" shows the plain label. Otherwise the count is shown in brackets.
+                    CRMLabel = count == "0" ? "CRM" : "CRM (" + count + ")";
+                    IsCRMEnabled = true;
+                }
+                catch (Exception ex)
+                {
+                    ErrorDialog.ShowDialog(ex);
+                }
             }
         }
 
