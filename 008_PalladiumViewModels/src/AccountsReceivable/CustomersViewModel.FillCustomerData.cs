@@ -292,8 +292,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 var utilityPersonList = await this._importPastelConvWizardDB.GetSalesPersonsList();
                 var utilityPerson = new ObservableCollection<UtilitySalesPersonEntity>
                                        (utilityPersonList.Where(x => x.Inactive == false).OrderBy(x => x.SalesName));
-                // Defaults to "- None -". The customer's sales person, looked up by
-                // CustomerNumber, replaces it only when the name matches an active entry.
+                // Defaults to "- None -". The customer's sales person, looked up by the
+                // selected customer's name, replaces it only when the name matches an active entry.
                 // CustomerNumber at this point still holds the value from before this load.
                 this.SelectedSalesPersonsCombo = this.AllSalesPersons[0];
 
@@ -305,7 +305,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
 
-                var custSalesPerson = await this._commonAccessDB.GetSingleSalesName(this.CustomerNumber);
+                var custSalesPerson = await this._commonAccessDB.GetSingleSalesName(this.SelectedCustomerEntity != null ? this.SelectedCustomerEntity.CustomerName : string.Empty);
                 string SelectedSalesPerson = custSalesPerson;
 
                 if (!string.IsNullOrEmpty(SelectedSalesPerson))
@@ -464,7 +464,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
 
                     this.NudCreditLimitOverride = SingleCustomer[0].CreditLimitOverride;
-                    this.LimitOverrideExpiryDate = SingleCustomer[0].CreditLimitExpiryDate.Value;
+                    this.LimitOverrideExpiryDate = SingleCustomer[0].CreditLimitExpiryDate.GetValueOrDefault();
 
                     // Each case sets only one of the three backorder flags, and none of them is
                     // cleared first. Any other stored value sets none.
@@ -568,12 +568,20 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         this.Contact2Text = SingleCustomer[0].Contact2;
                     }
+                    else
+                    {
+                        this.Contact2Text = string.Empty;
+                    }
 
                     this.EmailOQText = SingleCustomer[0].EmailOso;
 
                     if (!string.IsNullOrEmpty(SingleCustomer[0].Suburb))
                     {
                         this.SuburbText = SingleCustomer[0].Suburb;
+                    }
+                    else
+                    {
+                        this.SuburbText = string.Empty;
                     }
 
                     if (string.IsNullOrEmpty(this.WebSiteText))
@@ -611,15 +619,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     this.Field17 = SingleCustomer[0].Field17;
                     this.Field18 = SingleCustomer[0].Field18;
 
-                    if (this.Facebook != null)
-                    {
-                        this.Facebook = SingleCustomer[0].FaceBook;
-                    }
-
-                    if (this.LinkedIn != null)
-                    {
-                        this.LinkedIn = SingleCustomer[0].LinkedIn;
-                    }
+                    this.Facebook = SingleCustomer[0].FaceBook;
+                    this.LinkedIn = SingleCustomer[0].LinkedIn;
 
                     this.LoadingForm = false;
                 }
@@ -652,12 +653,12 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 try
                 {
-                    // When only the country name is stored, it is matched against CountryCode of
+                    // When only the country name is stored, it is matched against CountryName of
                     // the loaded countries. If nothing matches, FirstOrDefault gives null and the
                     // exception is caught, so CountryCode stays empty and no country is selected.
                     if (string.IsNullOrEmpty(CountryCode) && !string.IsNullOrEmpty(Country))
                     {
-                        CountryCode = this.AllCountries != null && this.AllCountries.Count > 0 ? this.AllCountries.Where(x => x.CountryCode == Country).FirstOrDefault().CountryCode : string.Empty;
+                        CountryCode = this.AllCountries != null && this.AllCountries.Count > 0 ? this.AllCountries.Where(x => x.CountryName == Country).FirstOrDefault().CountryCode : string.Empty;
                     }
                 }
                 catch { CountryCode = string.Empty; }
