@@ -146,7 +146,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 			{
 				if (!string.IsNullOrEmpty(WebSiteText))
 				{
-					if(!WebSiteText.StartsWith("http://"))
+					if(!WebSiteText.StartsWith("http://", StringComparison.OrdinalIgnoreCase) && !WebSiteText.StartsWith("https://", StringComparison.OrdinalIgnoreCase))
 					{
 						throw new Common.Helpers.InvalidUserOperationException(Common.Shared.ExceptionMessage.WebsiteAddressError);
 					}
