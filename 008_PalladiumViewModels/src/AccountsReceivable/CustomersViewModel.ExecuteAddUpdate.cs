@@ -444,26 +444,26 @@ namespace Palladium.ViewModels.AccountsReceivable
                     invoiceDocEntity.Field12 = string.Empty;
 
 
-                    // For home-currency rows, all three formatted totals are built from the
-                    // carried exchangeRateAmount rather than from the row's own Amount.
+                    // For home-currency rows, all three formatted totals are built from the row's
+                    // own Amount, as foreign rows use their AmountF.
                     if (SelectedCurrencyCodeCombo != null &&
                         string.Compare(SelectedCurrencyCodeCombo.CurrencyCode, SystemVariables.PL_HomeCurrencyCode,
                             true) == 0)
                     {
                         invoiceDocEntity.SubFormated =
-                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(exchangeRateAmount,
+                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(salesHistory.Amount,
                                 SelectedCurrencyCodeCombo != null
                                     ? SelectedCurrencyCodeCombo.CurrencyCode
                                     : string.Empty);
 
                         invoiceDocEntity.VATFormatted =
-                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(exchangeRateAmount,
+                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(salesHistory.Amount,
                                 SelectedCurrencyCodeCombo != null
                                     ? SelectedCurrencyCodeCombo.CurrencyCode
                                     : string.Empty);
 
                         invoiceDocEntity.TotFormatted =
-                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(exchangeRateAmount,
+                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(salesHistory.Amount,
                                 SelectedCurrencyCodeCombo != null
                                     ? SelectedCurrencyCodeCombo.CurrencyCode
                                     : string.Empty);
@@ -597,9 +597,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     customerTransactionEntity.InvDepNumber = "History";
                     customerTransactionEntity.SoNumber = string.Empty;
                     customerTransactionEntity.TransType = 1;
-                    // The transaction's home amount takes exchangeRateAmount, not the row's
-                    // Amount.
-                    customerTransactionEntity.InvAmount = exchangeRateAmount;
+                    // The transaction's home amount takes the row's Amount.
+                    customerTransactionEntity.InvAmount = salesHistory.Amount;
                     if (SelectedCurrencyCodeCombo != null &&
                         string.Compare(SelectedCurrencyCodeCombo.CurrencyCode, SystemVariables.PL_HomeCurrencyCode,
                             true) == 0)
@@ -615,10 +614,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         if (exchangeRateAmount != decimal.Zero)
                         {
-                            // The transaction's rate divides exchangeRateAmount by the foreign
-                            // amount, rounded to 6 places. For example, 11.5 / 100 gives 0.115.
+                            // The transaction's rate is the exchangeRateAmount computed above.
                             // When exchangeRateAmount is zero, the rate stays 1.
-                            exchangeRate = Math.Round(exchangeRateAmount/salesHistory.AmountF, 6);
+                            exchangeRate = exchangeRateAmount;
                         }
 
                         customerTransactionEntity.InvAmountF = salesHistory.AmountF;
@@ -640,7 +638,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // The settlement discount is rounded to 2 places. For example, 1150 × 0.025
                     // gives 28.75. The foreign figure is always computed but stored only for
                     // foreign rows; home rows store 0.
-                    var discAvailRoundOf = exchangeRateAmount*termDA;
+                    var discAvailRoundOf = salesHistory.Amount*termDA;
                     discAvailRoundOf = Math.Round(discAvailRoundOf, 2);
 
                     var discAvailRoundOfForeign = salesHistory.AmountF*termDA;
@@ -739,11 +737,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                                       new List<CustomerTransactionDTEntity>();
                     customerTransactionDetailEntity.JournalDate = salesHistory.InvoiceDate;
                     customerTransactionDetailEntity.CustPayID = null;
-                    // Both fields start from exchangeRateAmount. Home rows then reset
+                    // Both fields start from the row's Amount. Home rows then reset
                     // AmtOwingAtTime to zero, and foreign rows overwrite it with the foreign
                     // amount.
-                    customerTransactionDetailEntity.Amount = exchangeRateAmount;
-                    customerTransactionDetailEntity.AmtOwingAtTime = exchangeRateAmount;
+                    customerTransactionDetailEntity.Amount = salesHistory.Amount;
+                    customerTransactionDetailEntity.AmtOwingAtTime = salesHistory.Amount;
                     if (SelectedCurrencyCodeCombo != null &&
                         string.Compare(SelectedCurrencyCodeCombo.CurrencyCode, SystemVariables.PL_HomeCurrencyCode,
                             true) == 0)
@@ -950,7 +948,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // ToList copies only the list. The items are shared, so converting CreatedAt to
                 // local time changes the tracking entries themselves, and a later save converts
                 // them again.
-                authorizeTrackingList.ToList().ForEach(x => x.CreatedAt = (DateTime?)x.CreatedAt != null ? x.CreatedAt.Value.ToLocalTime() : x.CreatedAt.Value);
+                authorizeTrackingList.ToList().ForEach(x => x.CreatedAt = (DateTime?)x.CreatedAt != null ? x.CreatedAt.Value.ToLocalTime() : x.CreatedAt);
                 customerDetailEntity.AuthorizeTrackingList = authorizeTrackingList;
                 // The JSON is taken before the save call, so the offline copy holds the entity as
                 // it was sent.
