@@ -134,8 +134,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 //Tax tabpage controls :
                 CustomerDetailEntity.IsWithholdTax = IsChkWithhold;
-                if (SelectedTaxCodesCombo == null)
-                    CustomerDetailEntity.TaxCode = null;
+                if (SelectedWTTaxCodesCombo == null)
+                    CustomerDetailEntity.WithholdTaxCode = null;
                 else
                     CustomerDetailEntity.WithholdTaxCode = SelectedWTTaxCodesCombo != null ? SelectedWTTaxCodesCombo.TaxCode : null;
 
@@ -357,7 +357,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
 
                     InvoiceDocEntity.Term = SelectedTermsCombo != null ? SelectedTermsCombo.Term : string.Empty;
-                    if (SelectedDepartmentsCombo != null && !SystemVariables.PL_DepartmentsEnabled && SelectedDepartmentsCombo != null)
+                    if (SelectedDepartmentsCombo != null && SystemVariables.PL_DepartmentsEnabled && SelectedDepartmentsCombo != null)
                         InvoiceDocEntity.Dept = SelectedDepartmentsCombo.Dept;
 
                     InvoiceDocEntity.Field1 = string.Empty;
@@ -375,9 +375,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     if (SelectedCurrencyCodeCombo != null && string.Compare(SelectedCurrencyCodeCombo.CurrencyCode, SystemVariables.PL_HomeCurrencyCode, true) == 0)
                     {
-                        InvoiceDocEntity.SubFormated = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(oSalesHistoryExchangeRate, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
-                        InvoiceDocEntity.VATFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(oSalesHistoryExchangeRate, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
-                        InvoiceDocEntity.TotFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(oSalesHistoryExchangeRate, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
+                        InvoiceDocEntity.SubFormated = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(x.Amount, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
+                        InvoiceDocEntity.VATFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(x.Amount, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
+                        InvoiceDocEntity.TotFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(x.Amount, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
                     }
                     else
                     {
@@ -449,7 +449,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     var CustomerTransactionEntity = new CustomerTransactionEntity();
 
-                    CustomerDetailEntity.CustomerTransactionsList = new List<CustomerTransactionEntity>();
+                    CustomerDetailEntity.CustomerTransactionsList = CustomerDetailEntity.CustomerTransactionsList ?? new List<CustomerTransactionEntity>();
                     CustomerTransactionEntity.CustID = CustomerNumber;
                     CustomerTransactionEntity.CustName = CustomerNumber;
                     CustomerTransactionEntity.SystemDate = DateTime.Today;
@@ -462,7 +462,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     CustomerTransactionEntity.SoNumber = string.Empty;
                     CustomerTransactionEntity.TransType = 1;
-                    CustomerTransactionEntity.InvAmount = oSalesHistoryExchangeRate;
+                    CustomerTransactionEntity.InvAmount = x.Amount;
 
                     if (SelectedCurrencyCodeCombo != null && string.Compare(SelectedCurrencyCodeCombo.CurrencyCode, SystemVariables.PL_HomeCurrencyCode, true) == 0)
                     {
@@ -473,11 +473,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                     else
                     {
-                        // This rate is derived from the invoice rate divided by the foreign
-                        // amount, rounded to 6 decimals. It stays 1 when that rate is 0.
+                        // This rate is taken from the invoice exchange rate, already rounded
+                        // to 6 decimals. It stays 1 when that rate is 0.
                         decimal oTranExchangeRate = 1;
                         if (oSalesHistoryExchangeRate != 0)
-                            oTranExchangeRate = Math.Round((oSalesHistoryExchangeRate / x.AmountF), 6);
+                            oTranExchangeRate = oSalesHistoryExchangeRate;
                         CustomerTransactionEntity.InvAmountF = x.AmountF;
                         CustomerTransactionEntity.Currency = SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty;
                         CustomerTransactionEntity.IsForeign = true;
@@ -492,7 +492,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // The settlement discount is rounded to 2 decimals separately in home and
                     // foreign currency. Example: 1000 × 0.025 = 25.00. DiscAvailF stays 0 for
                     // home-currency customers.
-                    decimal oAmtDiscAvail = oSalesHistoryExchangeRate * oTermDiscPercent;
+                    decimal oAmtDiscAvail = x.Amount * oTermDiscPercent;
                     oAmtDiscAvail = Math.Round(oAmtDiscAvail, 2);
                     decimal oAmtDiscAvailF = x.AmountF * oTermDiscPercent;
                     oAmtDiscAvailF = Math.Round(oAmtDiscAvailF, 2);
@@ -569,10 +569,10 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     var CustomerTransactionDTEntity = new CustomerTransactionDTEntity();
 
-                    CustomerDetailEntity.CustomerTransactionsDTList = new List<CustomerTransactionDTEntity>();
+                    CustomerDetailEntity.CustomerTransactionsDTList = CustomerDetailEntity.CustomerTransactionsDTList ?? new List<CustomerTransactionDTEntity>();
                     CustomerTransactionDTEntity.JournalDate = x.InvoiceDate;
                     CustomerTransactionDTEntity.CustPayID = null;
-                    CustomerTransactionDTEntity.Amount = oSalesHistoryExchangeRate;
+                    CustomerTransactionDTEntity.Amount = x.Amount;
                     // For home-currency customers, AmtOwingAtTime is overwritten with 0 just
                     // below. Only foreign customers keep the foreign amount owing.
                     CustomerTransactionDTEntity.AmtOwingAtTime = oSalesHistoryExchangeRate;
@@ -674,7 +674,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
 
                     InvoiceDocEntity.Term = SelectedTermsCombo != null ? SelectedTermsCombo.Term : string.Empty;
-                    if (SelectedDepartmentsCombo != null && !SystemVariables.PL_DepartmentsEnabled && SelectedDepartmentsCombo != null)
+                    if (SelectedDepartmentsCombo != null && SystemVariables.PL_DepartmentsEnabled && SelectedDepartmentsCombo != null)
                         InvoiceDocEntity.Dept = SelectedDepartmentsCombo.Dept;
 
                     InvoiceDocEntity.Field1 = string.Empty;
@@ -692,9 +692,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     if (SelectedCurrencyCodeCombo != null && string.Compare(SelectedCurrencyCodeCombo.CurrencyCode, SystemVariables.PL_HomeCurrencyCode, true) == 0)
                     {
-                        InvoiceDocEntity.SubFormated = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(oSalesHistoryExchangeRate, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
-                        InvoiceDocEntity.VATFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(oSalesHistoryExchangeRate, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
-                        InvoiceDocEntity.TotFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(oSalesHistoryExchangeRate, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
+                        InvoiceDocEntity.SubFormated = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(doc.Amount, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
+                        InvoiceDocEntity.VATFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(doc.Amount, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
+                        InvoiceDocEntity.TotFormatted = CommonProperties.oCurrencyFormat.FormatNumberToCurrency(doc.Amount, SelectedCurrencyCodeCombo != null ? SelectedCurrencyCodeCombo.CurrencyCode : string.Empty);
                     }
                     else
                     {
@@ -744,6 +744,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             catch (Exception e)
             {
+                LoadingForm = false;
                 ErrorDialog.ShowDialog(e, false);
                 return false;
             }
