@@ -20,6 +20,7 @@ using Palladium.ViewModels.Inventory;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
+using System.Globalization;
 using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
@@ -225,25 +226,25 @@ namespace Palladium.ViewModels.AccountsReceivable
         public CustomersViewModel(bool isFromCustPicker = false, bool isFromPOS = false)
         {
             // Friday and Saturday trading start at 8:00 AM by default. Convert.ToDateTime parses
-            // this text with the current culture, so the string must stay readable as a date under
+            // this text with the invariant culture, so the string reads the same as a date under
             // every culture the app runs in.
-            TradingFromFri = TradingFromSat = Convert.ToDateTime("23-May-08 8:00 AM");
+            TradingFromFri = TradingFromSat = Convert.ToDateTime("23-May-08 8:00 AM", CultureInfo.InvariantCulture);
             // The chained assignment copies Friday's start time to the other five days. DateTime
             // is a value type, so each day holds its own copy and can later change alone.
             TradingFromSun = TradingFromMon = TradingFromTue = TradingFromWed = TradingFromThu = TradingFromFri;
 
             // Delivery start times get the same 8:00 AM default as trading times, but they are set
             // on their own so the two can differ later.
-            DelFromFri = DelFromSat = Convert.ToDateTime("23-May-08 8:00 AM");
+            DelFromFri = DelFromSat = Convert.ToDateTime("23-May-08 8:00 AM", CultureInfo.InvariantCulture);
             DelFromSun = DelFromMon = DelFromTue = DelFromWed = DelFromThu = DelFromFri;
 
             // Trading end times default to 8:00 PM, giving a 12-hour window on every day until
             // stored times load.
-            TradingToFri = TradingToSat = Convert.ToDateTime("23-May-08 8:00 PM");
+            TradingToFri = TradingToSat = Convert.ToDateTime("23-May-08 8:00 PM", CultureInfo.InvariantCulture);
             TradingToSun = TradingToMon = TradingToTue = TradingToWed = TradingToThu = TradingToFri;
 
             // Delivery end times also default to 8:00 PM on all seven days.
-            DelToFri = DelToSat = Convert.ToDateTime("23-May-08 8:00 PM");
+            DelToFri = DelToSat = Convert.ToDateTime("23-May-08 8:00 PM", CultureInfo.InvariantCulture);
             DelToSun = DelToMon = DelToTue = DelToWed = DelToThu = DelToFri;
 
             // The data-access objects are created before any command is wired, because the command
