@@ -131,6 +131,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // CustomerGridData without changing CustomerData.
                     CustomerGridData = new ObservableCollection<CustomerEntity>(CustomerData);
                 }
+                else
+                {
+                    CustomerGridData = new ObservableCollection<CustomerEntity>();
+                }
             }
             catch (Exception ex)
             {
@@ -144,11 +148,10 @@ namespace Palladium.ViewModels.AccountsReceivable
         public void CustomerSearchFilter()
         {
             // The match ignores case and looks for the text anywhere in the name or description.
-            // For example, "acme" matches "ACME Corp". A null CustomerName or CustomerDesc throws
-            // here.
+            // For example, "acme" matches "ACME Corp". A null CustomerName throws here.
             if (CustomerData != null && CustomerData.Count > 0 && !string.IsNullOrEmpty(SearchText))
             {
-                CustomerGridData = new ObservableCollection<CustomerEntity>(CustomerData.Where(t => (t.CustomerName.ToLower()).Contains(SearchText.ToLower()) || (t.CustomerDesc.ToLower()).Contains(SearchText.ToLower())));
+                CustomerGridData = new ObservableCollection<CustomerEntity>(CustomerData.Where(t => (t.CustomerName.ToLower()).Contains(SearchText.ToLower()) || ((t.CustomerDesc ?? string.Empty).ToLower()).Contains(SearchText.ToLower())));
             }
             else if (CustomerData != null && CustomerData.Count > 0 && string.IsNullOrEmpty(SearchText))
             {
