@@ -236,79 +236,79 @@ namespace Palladium.ViewModels.AccountsReceivable
                         if (string.IsNullOrEmpty(Field3))
                             result = OptionFields.Rec3;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field4")
+                    if (propertyName == string.Empty || propertyName == "Field4")
                     {
                         if (string.IsNullOrEmpty(Field4))
                             result = OptionFields.Rec4;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field5")
+                    if (propertyName == string.Empty || propertyName == "Field5")
                     {
                         if (string.IsNullOrEmpty(Field5))
                             result = OptionFields.Rec5;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field6")
+                    if (propertyName == string.Empty || propertyName == "Field6")
                     {
                         if (string.IsNullOrEmpty(Field6))
                             result = OptionFields.Rec6;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field7")
+                    if (propertyName == string.Empty || propertyName == "Field7")
                     {
                         if (string.IsNullOrEmpty(Field7))
                             result = OptionFields.Rec7;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field8")
+                    if (propertyName == string.Empty || propertyName == "Field8")
                     {
                         if (string.IsNullOrEmpty(Field8))
                             result = OptionFields.Rec8;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field9")
+                    if (propertyName == string.Empty || propertyName == "Field9")
                     {
                         if (string.IsNullOrEmpty(Field9))
                             result = OptionFields.Rec9;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field10")
+                    if (propertyName == string.Empty || propertyName == "Field10")
                     {
                         if (string.IsNullOrEmpty(Field10))
                             result = OptionFields.Rec10;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field11")
+                    if (propertyName == string.Empty || propertyName == "Field11")
                     {
                         if (string.IsNullOrEmpty(Field11))
                             result = OptionFields.Rec11;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field12")
+                    if (propertyName == string.Empty || propertyName == "Field12")
                     {
                         if (string.IsNullOrEmpty(Field12))
                             result = OptionFields.Rec12;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field13")
+                    if (propertyName == string.Empty || propertyName == "Field13")
                     {
                         // Fields 13 to 18 are tested through ToString, so whatever each of those
                         // values prints as decides whether the field counts as empty.
                         if (string.IsNullOrEmpty(Field13.ToString()))
                             result = OptionFields.Rec13;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field14")
+                    if (propertyName == string.Empty || propertyName == "Field14")
                     {
                         if (string.IsNullOrEmpty(Field14.ToString()))
                             result = OptionFields.Rec14;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field15")
+                    if (propertyName == string.Empty || propertyName == "Field15")
                     {
                         if (string.IsNullOrEmpty(Field15.ToString()))
                             result = OptionFields.Rec15;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field16")
+                    if (propertyName == string.Empty || propertyName == "Field16")
                     {
                         if (string.IsNullOrEmpty(Field16.ToString()))
                             result = OptionFields.Rec16;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field17")
+                    if (propertyName == string.Empty || propertyName == "Field17")
                     {
                         if (string.IsNullOrEmpty(Field17.ToString()))
                             result = OptionFields.Rec17;
                     }
-                    else if (propertyName == string.Empty || propertyName == "Field18")
+                    if (propertyName == string.Empty || propertyName == "Field18")
                     {
                         if (string.IsNullOrEmpty(Field18.ToString()))
                             result = OptionFields.Rec18;
@@ -368,7 +368,8 @@ namespace Palladium.ViewModels.AccountsReceivable
             // cannot be encrypted.
             if (IsPasswordTextVisible && string.IsNullOrEmpty(PasswordText))
             {
-                throw new InvalidUserOperationException(ExceptionMessage.PasswordNotBeBlank);
+                ErrorDialog.ShowDialog(new InvalidUserOperationException(ExceptionMessage.PasswordNotBeBlank), false);
+                return;
             }
 
             OpenFileDialog folderBrowserDialog = new OpenFileDialog();
