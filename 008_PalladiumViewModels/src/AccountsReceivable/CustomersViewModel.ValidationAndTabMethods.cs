@@ -115,7 +115,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         /// <summary>
         /// Deletes every selected contact one at a time, in selection order. A failure stops the
-        /// remaining deletes and is shown, then rethrown.
+        /// remaining deletes and is shown.
         /// </summary>
         public async void DeleteCustomerContact()
         {
@@ -132,7 +132,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
-                throw;
             }
 
             finally
@@ -874,7 +873,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     if (CustomerItemsEntities.Any(x => x.PartNumber == item.PartNumber))
                     {
-                        return;
+                        continue;
                     }
                     else
                     {
