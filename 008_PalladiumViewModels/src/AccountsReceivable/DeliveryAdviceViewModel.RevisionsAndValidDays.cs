@@ -196,6 +196,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // from this table. CopyToDataTable throws when given no rows.
                 DataTable dt = (from s in objsales.tblInvDocDT.AsEnumerable()
                                 where s.uidTransactionFieldID == uids[i]
+                                let rev = Convert.ToInt32(s.RevisionNumber)
+                                orderby rev < Revid[i] ? -rev : rev
                                 select s).CopyToDataTable();
 
 
@@ -225,9 +227,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                 dr["TaxCode"] = dt.Rows[0]["TaxCode"];
                 dr["TaxAmount"] = Math.Round(Convert.ToDecimal(dt.Rows[0]["TaxAmount"]), 2);
                 dr["LineTotal"] = Math.Round(Convert.ToDecimal(dt.Rows[0]["LineTotal"]), 2);
-                // The copy takes its values and revision number from the first matching row, not
-                // from the latest revision. For example, if the first row has revision 2, the copy
-                // gets revision 3.
+                // The copy takes its values and revision number from the latest row before the
+                // revision where the change was found. For example, if that row has revision 2, the
+                // copy gets revision 3.
                 dr["RevisionNumber"] = Convert.ToInt32(dt.Rows[0]["RevisionNumber"]) + 1;
                 dr["uidTransactionFieldID"] = dt.Rows[0]["uidTransactionFieldID"];
                 dr["IsbitDeleted"] = true;
