@@ -227,11 +227,15 @@ namespace Palladium.ViewModels.AccountsReceivable
 						partNumber = pickedItem.PartNumber;
 						pickTicket = pickedItem.PkTkDocID;
 						int salesRow = 0;
-						// Every order row is visited for each picked line, with no match on line
-						// number or part. Bin preparation therefore runs for every pair, and
-						// serials are looked up with each row's own part and location.
+						// Each picked line is applied only to the order row whose line number and
+						// part match it. Serials are looked up with that row's part and location.
 						while (salesRow < OrderDocDADTData.Count)
 						{
+							if (lineNo != Convert.ToString(OrderDocDADTData[salesRow].LineNo) || partNumber != OrderDocDADTData[salesRow].PartNumber)
+							{
+								salesRow++;
+								continue;
+							}
 							PrepareBinForAdjustStockPick(pickTicket, Convert.ToInt32(lineNo), salesRow);
 							if (OrderDocDADTData[salesRow].IsInvSerialType == true)
 							{
@@ -256,14 +260,13 @@ namespace Palladium.ViewModels.AccountsReceivable
 												serialnum.LineNumber = salesRow + 1;
 												serialnum.SerialNumber = entity.SerialNumber;
 												serialnum.Location = OrderDocDADTData[salesRow].Location;
-												// For SerialLotType 1 the row's Qty is used as the
-												// quantity of each serial instead of the picked
-												// entity's quantity, and the running total grows by
-												// Qty per serial.
+												// For SerialLotType 1 the picked entity's quantity is
+												// used as the quantity of each serial, and the running
+												// total grows by that quantity per serial.
 												if (entity.SerialLotType == 1)
 												{
-													serialnum.Quantity = OrderDocDADTData[salesRow].Qty;
-													totalQty += OrderDocDADTData[salesRow].Qty;
+													serialnum.Quantity = entity.Quantity;
+													totalQty += entity.Quantity;
 												}
 												else
 												{
