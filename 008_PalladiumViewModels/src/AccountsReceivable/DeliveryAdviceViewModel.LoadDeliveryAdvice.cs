@@ -470,7 +470,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 _isAllowNegInv = NegativesAllowed;
 
                 this.NoOfSalesCopy = mSysVariables.PL_UserSettings.NoSalesCopies;
-                this.ClearForm(true);
+                await this.ClearForm(true);
                 // The weight and volumetric inputs are disabled after ClearForm, so the clear
                 // cannot re-enable them.
                 if (!this.IsActivateProcessingDoc)
