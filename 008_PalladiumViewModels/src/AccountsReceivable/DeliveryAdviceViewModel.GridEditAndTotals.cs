@@ -225,7 +225,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             return IsISTerm;
         }
 
-        public void CalcTotals(bool isBypassMatrixType = false)
+        public async void CalcTotals(bool isBypassMatrixType = false)
         {
             // Totals are frozen once the document is posted, while DontCalcTotals is set, or while
             // a delivery cost line is being handled. Recording sets both Posted and DontCalcTotals
@@ -299,7 +299,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // not carried into this total. CalcDeliveryCost then adds into these fields, not
                 // into its parameters.
                 DelCostVal = DelCostVAT = 0;
-                CalcDeliveryCost(DelCostVal, DelCostVAT);
+                await CalcDeliveryCost(DelCostVal, DelCostVAT);
                 DeliveryCost = DelCostVal;
                 TotTax += DelCostVAT;
                 VAT = TotTax;
@@ -326,7 +326,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
         
 
-        public async void CalcDeliveryCost(decimal deliveryCostTotal, decimal deliveryVATTotal)
+        public async Task CalcDeliveryCost(decimal deliveryCostTotal, decimal deliveryVATTotal)
         {
             deliveryVATTotal = deliveryCostTotal = 0;
             if (IsDeliveryMethodVisible && !string.IsNullOrEmpty(SelectedDeliveryMethod) && _deliveryCostList != null && _deliveryCostList.Count > 0)
