@@ -827,12 +827,13 @@ namespace Palladium.ViewModels.AccountsReceivable
             var countDocId = 0;
             try
             {
-                // If the count lookup fails, the count stays at zero and removal goes ahead.
+                // If the count lookup fails, the error is shown and the note is not removed.
                 countDocId = await _salesDB.GetCustomerTransactionCount(DocNumber);
             }
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+                return;
             }
             // A note with linked transactions is never removed. The warning text depends on the
             // prefix of the source document number, and other prefixes get no message.
