@@ -97,7 +97,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     {
                                         if (serUserdata[i - 1].ExpiryDate.HasValue)
                                         {
-                                            userEntty.ExpiryDate = Convert.ToDateTime(serUserdata[i - 1].ExpiryDate.Value.ToString("yyyy-mm-dd hh:mm:ss"));
+                                            userEntty.ExpiryDate = Convert.ToDateTime(serUserdata[i - 1].ExpiryDate.Value.ToString("yyyy-MM-dd HH:mm:ss"));
                                         }
                                     }
 
@@ -176,9 +176,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public void FileRecordClick()
         {
-            // This guard blocks re-entry while a record is already under way. Note that FileRecord
-            // is async void, so the flag is reset in finally as soon as FileRecord reaches its
-            // first await, not when it finishes.
+            // This guard blocks re-entry while a record is already under way. FileRecord is async
+            // void, so it resets the flag itself when it finishes.
             if (_isRecordInProgress)
                 return;
             FocusedGridCell(OrderDocDADTData.Count, (SalesFieldName.Number).GetDescriptionAttribute(true));
@@ -194,7 +193,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             finally
             {
-                _isRecordInProgress = false;
                 _recordTag = string.Empty;
             }
         }
@@ -275,6 +273,10 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex, false);
+            }
+            finally
+            {
+                _isRecordInProgress = false;
             }
         }
 
