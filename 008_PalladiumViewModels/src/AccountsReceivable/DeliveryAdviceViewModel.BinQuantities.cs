@@ -115,9 +115,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                     else if (locationName != OrderDocDADTData[row].OldLocation)
                     {
-                        // This credits the bins of every row at the old location for the same
-                        // part, not just this row.
+                        // This credits this row's bins at the old location, then drops the row's
+                        // tracked entries so the same stock cannot be credited twice.
                         AdjustPreviousLocationQty(row);
+                        _listInvBinExtRowId.RemoveAll(x => x.RowId == OrderDocDADTData[row].RowId);
 
                         if (Conf.Shared.SystemVariables.PL_BinAllow)
                         {
@@ -255,10 +256,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                     else
                     {
-                        // This writes back the value read at entry. OldQty is left unchanged here,
-                        // and UpdateBinQtyAssignList works out the difference from the stored
-                        // IssueQty instead.
-                        OrderDocDADTData[row].OldQty = oldQty;
+                        // OldQty takes the quantity just assigned, so the next stock check adds
+                        // back the amount this row currently holds.
+                        OrderDocDADTData[row].OldQty = qty;
                         OrderDocDADTData[row].OldLocation = locationName;
                     }
                 }
@@ -478,9 +478,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 string partNumber = OrderDocDADTData[row].PartNumber;
 
                 List<InvExtBinEntity> listInvBinAdjust = new List<InvExtBinEntity>();
-                // The filter is by location and part only, not RowId. Other rows with the same
-                // part at that location are credited too.
-                listInvBinAdjust = _listInvBinExtRowId.Where(x => x.LocName == locationName && x.PartNumber == partNumber).ToList();
+                // The filter is by row, location and part, so only this row's entries are credited.
+                listInvBinAdjust = _listInvBinExtRowId.Where(x => x.RowId == OrderDocDADTData[row].RowId && x.LocName == locationName && x.PartNumber == partNumber).ToList();
                 if (listInvBinAdjust != null)
                 {
                     foreach (InvExtBinEntity item in listInvBinAdjust)
