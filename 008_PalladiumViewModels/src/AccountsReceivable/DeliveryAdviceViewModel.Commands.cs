@@ -35,7 +35,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             // Delivery charge lines are added to the grid before the line collection is copied
             // into the posting parameters, so the copy is meant to include them.
-            DeliveryCostsAdd();
+            await DeliveryCostsAdd();
 
             DAHelperEntity parm = new DAHelperEntity();
             parm.IsAdjusting = Adjusting;
@@ -260,7 +260,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             OrderDocDADTData.Add(new OrderDocDADTEntity());
         }
 
-        public async void DeliveryCostsAdd()
+        public async Task DeliveryCostsAdd()
         {
             try
             {
@@ -275,6 +275,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             // Each charge line goes into the last row of the grid, which is either
                             // a blank row added here or an incomplete row already at the end.
                             ValidateGridAddNewIfNeeded();
+                            var lastRow = OrderDocDADTData.LastOrDefault();
+                            if (lastRow != null && !String.IsNullOrEmpty(lastRow.PartNumber) && lastRow.Qty != decimal.Zero && !String.IsNullOrEmpty(lastRow.Location) && (!String.IsNullOrEmpty(lastRow.TaxCode) || TaxCodes.TaxNotSetup))
+                                OrderDocDADTData.Add(new OrderDocDADTEntity());
                             rowCount = OrderDocDADTData.Count - 1;
                             OrderDocDADTData[rowCount].IsVisible = false;
                             // The row object is replaced rather than edited, so the charge line
@@ -297,7 +300,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             {
                                 clTaxExemptions itemExemptions = new clTaxExemptions();
                                 List<string> taxInvNames = new List<string>(await _commonAccessDB.GetTaxInvName(obj.PartNumber));
-                                itemExemptions.Add(taxInvNames.ToString());
+                                foreach (string taxInvName in taxInvNames)
+                                    itemExemptions.Add(taxInvName);
                                 OrderDocDADTData.ElementAt(rowCount).TaxCode = obj.TaxCode;
 
                                 clTaxLine taxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref itemExemptions);
