@@ -565,10 +565,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 DocumentNumber = item.InvDocID,
                             });
                         }
-                        // The rows are sorted by document number. Grouping in
+                        // The rows are sorted by customer, then document number. Grouping in
                         // EmailInvoicesOrDocument only compares neighbouring rows, so this order
                         // decides which documents share a mail.
-                        emailDocumentEntities = emailDocumentEntities.OrderBy(x => x.DocumentNumber).ToList();
+                        emailDocumentEntities = emailDocumentEntities.OrderBy(x => x.Customer).ThenBy(x => x.DocumentNumber).ToList();
                         selectedDoc = GetSelectedDocumentIndex();
                         // Invoices pass false. Orders and quotes both pass true, and
                         // GenerateDocument then tells them apart through the selected document
@@ -576,13 +576,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                         switch (selectedDoc)
                         {
                             case 0:
-                                EmailInvoicesOrDocument(emailDocumentEntities, false);
+                                await EmailInvoicesOrDocument(emailDocumentEntities, false);
                                 break;
                             case 1:
-                                EmailInvoicesOrDocument(emailDocumentEntities, true);
+                                await EmailInvoicesOrDocument(emailDocumentEntities, true);
                                 break;
                             case 2:
-                                EmailInvoicesOrDocument(emailDocumentEntities, true);
+                                await EmailInvoicesOrDocument(emailDocumentEntities, true);
                                 break;
 
                         }
@@ -667,7 +667,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// B with 1, then A with 1. The email template is chosen from isDocument and the selected
         /// document type.
         /// </summary>
-        private void EmailInvoicesOrDocument(List<SalesDocumentEntity> documentList, bool isDocument)
+        private async Task EmailInvoicesOrDocument(List<SalesDocumentEntity> documentList, bool isDocument)
         {
             try
             {
@@ -694,9 +694,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             _emailsBatchEntity.Attachments = attachments;
                             FormsSets _formsSets = new FormsSets(false, "");
                             Email newMail = new Email();
-                            // Blocks on the lookup task. The result is converted to a string, so a
+                            // Awaits the lookup task. The result is converted to a string, so a
                             // missing address becomes an empty string.
-                            string customeremail = Convert.ToString(GetCustomerEmail(_emailsBatchEntity.Customer).Result);
+                            string customeremail = Convert.ToString(await GetCustomerEmail(_emailsBatchEntity.Customer));
                             if (!isDocument)
                             {
                                 newMail.SendMail(customeremail, SystemVariables.EmailFrom, _formsSets.ReceivablesEmailSI, "", _emailsBatchEntity.Attachments, null);
@@ -718,13 +718,13 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     if (!isDocument)
                     {
-                        // Each document is rendered to a PDF path. The generate calls are blocked
-                        // on, so rendering happens in row order.
-                        attachments.Add(GenerateInvoice(item.DocumentNumber, item.Customer).Result);
+                        // Each document is rendered to a PDF path. The generate calls are awaited
+                        // in turn, so rendering happens in row order.
+                        attachments.Add(await GenerateInvoice(item.DocumentNumber, item.Customer));
                     }
                     else
                     {
-                        attachments.Add(GenerateDocument(item.DocumentNumber, item.Customer).Result);
+                        attachments.Add(await GenerateDocument(item.DocumentNumber, item.Customer));
                     }
                     // The last row sends whatever group is open, including a group of one
                     // document.
@@ -733,7 +733,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         _emailsBatchEntity.Attachments = attachments;
                         FormsSets _formsSets = new FormsSets(false, "");
                         Email newMail = new Email();
-                        string customeremail = Convert.ToString(GetCustomerEmail(_emailsBatchEntity.Customer).Result);
+                        string customeremail = Convert.ToString(await GetCustomerEmail(_emailsBatchEntity.Customer));
                         if (!isDocument)
                         {
                             newMail.SendMail(customeremail, SystemVariables.EmailFrom, _formsSets.ReceivablesEmailSI, "", _emailsBatchEntity.Attachments, null);
