@@ -130,11 +130,10 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                     if (FreehandEntites.ElementAt(i).ContainerItemID == FreehandEntites.ElementAt(row).ContainerItemID)
                                     {
-                                        var obj = FreehandEntites.ElementAt(row);
+                                        var obj = FreehandEntites.ElementAt(i);
                                         // Each matching line's part is checked against the
                                         // location picked on the edited row, and the result is
-                                        // written back to the edited row, so the last match
-                                        // decides its Location.
+                                        // written to that matching line.
                                         obj.Location = await FetchInvLocation(FreehandEntites.ElementAt(i).PartNumber, true, FreehandEntites.ElementAt(row).Location);
                                         obj = null;
                                     }
