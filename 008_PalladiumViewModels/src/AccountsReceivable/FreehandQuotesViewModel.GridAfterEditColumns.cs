@@ -46,10 +46,10 @@ namespace Palladium.ViewModels.AccountsReceivable {
 
                 if (string.Compare(fieldName, EnumHelper.GetDescriptionAttribute(FreehandFieldName.PartNumber)) == 0) {
                     try {
-                        // Clearing the part number empties every line on the quote, not only this
-                        // one, and then lets the grid add a fresh blank line.
+                        // Clearing the part number removes this line only, and then lets the grid
+                        // add a fresh blank line.
                         if (String.IsNullOrEmpty(partNumber)) {
-                            FreehandEntites.Clear();
+                            FreehandEntites.RemoveAt(row);
                             ValidateGridAddNewIfNeeded();
                             return;
                         }
