@@ -540,8 +540,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         /// <summary>
         /// IsApprovalMenuVisible and IsApproveVisible share the _isApproveVisible backing field.
-        /// Setting either one changes what both getters return, but each setter raises a
-        /// notification only for its own name.
+        /// Setting either one changes what both getters return; IsApprovalMenuVisible notifies
+        /// both names, while IsApproveVisible notifies only its own.
         /// </summary>
         public bool IsApprovalMenuVisible
         {
@@ -550,6 +550,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 _isApproveVisible = value;
                 RaisePropertyChanged(() => IsApprovalMenuVisible);
+                RaisePropertyChanged(() => IsApproveVisible);
             }
         }
 
