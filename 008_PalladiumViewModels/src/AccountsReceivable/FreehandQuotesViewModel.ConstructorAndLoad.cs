@@ -571,10 +571,10 @@ namespace Palladium.ViewModels.AccountsReceivable
             // with whatever lists were filled before the failure.
             await ClearForm(true);
 
-            // This reads _defaultOptions, so it relies on GetDefaultNotesOptions having completed
+            // This reads _defaultOptions, which is set only when GetDefaultNotesOptions completed
             // in the try block. When processing documents are not activated, the weight and
             // volumetric controls are disabled.
-            if (!_defaultOptions.ActivateProcessingDoc)
+            if (_defaultOptions != null && !_defaultOptions.ActivateProcessingDoc)
             {
                 IsWeightBtnEnabled = false;
                 IsWeightEnabled = false;
