@@ -191,6 +191,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+                return false;
             }
 
             return true;
@@ -715,7 +716,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     // A contract discount replaces the line discount unless the
                                     // line holds a default contract price that the user has since
                                     // changed.
-                                    if (!item.IsContPriceDefault || item.Price == item.CostPriceValue)
+                                    if (!item.IsContPriceDefault || item.DiscountPercentage == item.CostPriceValue)
                                     {
                                         item.IsContPriceOverride = true;
                                         item.DiscountPercentage = tempValue;
