@@ -632,9 +632,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                                             itemExist = true;
                                             item.Qty = upsellItem.Quantity;
                                             GridAfterEdit(FreehandFieldName.Qty.GetDescriptionAttribute(true), x, false);
-                                            x++;
                                         }
                                     }
+                                    x++;
                                 }
                                 if (!itemExist)
                                 {
