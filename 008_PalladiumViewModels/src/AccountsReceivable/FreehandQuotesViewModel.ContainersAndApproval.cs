@@ -65,7 +65,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         ValidateGridAddNewIfNeeded();
                         int rowCount = FreehandEntites.Count - 1;
                         FreehandEntites.ElementAt(rowCount).PartNumber = invUpsell.PartItemNumber;
-                        FreehandEntites.ElementAt(rowCount).Location = await FetchInvLocation(invUpsell.PartNumber, false, "");
+                        FreehandEntites.ElementAt(rowCount).Location = await FetchInvLocation(invUpsell.PartItemNumber, false, "");
                         FreehandEntites.ElementAt(rowCount).PartDesc = invUpsell.UpsellDescription;
                         FreehandEntites.ElementAt(rowCount).Qty = invUpsell.QtyToUse;
                         FreehandEntites.ElementAt(rowCount).TaxCode = _taxCode;
@@ -229,12 +229,12 @@ namespace Palladium.ViewModels.AccountsReceivable
             _isContainerItemsOpened = true;
             List<InvItemContainersEntity> ContainerList = new List<InvItemContainersEntity>();
             _isCheckContainerTag = "Busy";
-            // This await happens before the try block, so a failure here escapes to the caller and
-            // the "Busy" tag is never reset.
-            IEnumerable<InvContainerEntity> containers = await _salesDB.GetQuantityContainers();
-            var containerList = new List<InvContainerEntity>(containers);
             try
             {
+            // This await happens inside the try block, so a failure here is caught and the
+            // finally block resets the "Busy" tag.
+            IEnumerable<InvContainerEntity> containers = await _salesDB.GetQuantityContainers();
+            var containerList = new List<InvContainerEntity>(containers);
                 if (isContainer)
                 {
                     foreach (var item in FreehandEntites)
@@ -482,8 +482,6 @@ namespace Palladium.ViewModels.AccountsReceivable
         public void ApproveClick()
         {
             CommonApproveDecline(true);
-            _isQuoteApproved = true;
-            LockDownAfterRecord();
         }
 
         /// <summary>
@@ -496,8 +494,9 @@ namespace Palladium.ViewModels.AccountsReceivable
         }       
 
         /// <summary>
-        /// Async void: ApproveClick and DeclineClick go on without waiting for this to finish, so
-        /// LockDownAfterRecord or NewFreehand runs while the update may still be pending.
+        /// Async void: DeclineClick goes on without waiting for this to finish, so NewFreehand
+        /// runs while the update may still be pending. An approval is flagged and the form locked
+        /// only after the update succeeds.
         /// </summary>
         public async void CommonApproveDecline(bool isApprove)
         {
@@ -539,6 +538,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // succeeds.
                 IsApproveVisible = false;
                 IsDeclineVisible = false;
+                if (isApprove)
+                {
+                    _isQuoteApproved = true;
+                    LockDownAfterRecord();
+                }
             }
             catch (Exception ex)
             {
@@ -611,13 +615,14 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 _isUpsellItemLoad = false;
 
-                // enabledCount never changes, so every picked item after the first goes to row
-                // index Count. That row must exist by the next loop, presumably as a new row
-                // created by GridAfterEdit.
+                // enabledCount counts the items placed so far. Every picked item after the first
+                // goes to the free last row, which ValidateGridAddNewIfNeeded makes sure exists.
                 if (enabledCount < inventoryPickerViewModel.PickedInventoryList.Count)
                 {
-                    row = FreehandEntites.Count;
+                    ValidateGridAddNewIfNeeded();
+                    row = FreehandEntites.Count - 1;
                 }
+                enabledCount++;
             }
 
             // Focus moves to the Qty cell of the last row filled.
