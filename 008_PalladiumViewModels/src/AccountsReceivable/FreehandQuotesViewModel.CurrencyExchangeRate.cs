@@ -25,9 +25,11 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 if (await ClearForm(false) == false)
                 {
-                    // If the clear is declined, restore the combo to the previous currency so the
-                    // form and its lines stay in that currency.
-                    SelectedCurrencyCombo = SelectedCurrencyCode; return;
+                    // If the clear is declined, restore the combo to the previous currency's entry
+                    // so the form and its lines stay in that currency. The field is set directly,
+                    // so this method does not run again and ask a second time.
+                    _selectedCurrencyCombo = AllCurrency.ElementAt(AllCurrencyCode.IndexOf(SelectedCurrencyCode));
+                    RaisePropertyChanged(() => SelectedCurrencyCombo); return;
                 }
             }
 
