@@ -433,7 +433,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// Saleses the person changed.
         /// </summary>
-        public void SalesPersonChanged()
+        public async void SalesPersonChanged()
         {
             try
             {
@@ -456,7 +456,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // dialog is cancelled, the selection is reverted and nothing is applied.
                 if (!CommonProperties.PL_oCurrentUser.ARSalesPersonChangeApproval)
                 {
-                    SalesPersonChangeShowAuth();
+                    await SalesPersonChangeShowAuth();
                     if (_isAbnormalExit)
                     {
                         return;
@@ -505,7 +505,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
         }
 
-        private async void SalesPersonChangeShowAuth()
+        private async Task SalesPersonChangeShowAuth()
         {
             AuthorizationViewModel authorizationViewModel = new AuthorizationViewModel(AuthorizationType.OrderScreen);
             authorizationViewModel.WindowTitle = ApplicationProductName.SalesPersonTitle + authorizationViewModel.WindowTitle;
@@ -547,18 +547,18 @@ namespace Palladium.ViewModels.AccountsReceivable
                         _isAbnormalExit = true;
                         return;
                     }
-                    // The new salesperson is recorded as the accepted one before the password is
-                    // checked. A password failure loops back to the dialog rather than reverting
+                    // The new salesperson is recorded as the accepted one once the password
+                    // matches. A password failure loops back to the dialog rather than reverting
                     // the selection.
-                    _selectedSalesPersonTag = SelectedSalesPerson;
                     // password enter events
-                    if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
+                    if (CommonFunctions.PasswordMatches(authorizationViewModel.Password, authorizationViewModel.SelectedUser.Password))
                     {
+                        _selectedSalesPersonTag = SelectedSalesPerson;
                         continue;
                     }
                     MessageBox.Show(ApplicationProductName.PasswordFailure, ApplicationProductName.ApplicationProductName,
                         MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
-                    _authorizationViewModel.Password = null;
+                    authorizationViewModel.Password = null;
                     showPasswordWarning = true;
                 } while (showPasswordWarning);
                 // Every authorized change adds one tracking entry. The reason code is filled in
