@@ -760,7 +760,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     if (row.LineNumber > 0 && !string.IsNullOrEmpty(row.PartNumber))
                     {
-                        val += row.UnitCost;
+                        val += row.Amount;
                     }
                 }
                 Total = val;
@@ -776,10 +776,12 @@ namespace Palladium.ViewModels.AccountsReceivable
            return await _invTransferDB.GetNextDocNumber(addincrement, _nextDocNumber);
         }
 
-        public void NewAddForm()
+        public async void NewAddForm()
         {
-                ClearForm(false);
-            SetAttachedFiles(_tempGuid);
+            if (await ClearForm(false))
+            {
+                SetAttachedFiles(_tempGuid);
+            }
 
         }
         /// <summary>
@@ -825,6 +827,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
 
             LoadDocument(invDocPickerViewModel.PickedDocNumber);
+            SetAttachedFiles(invDocPickerViewModel.PickedDocNumber);
         }
 
         /// <summary>
@@ -993,9 +996,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     return;
                 }
                 LoadDocument(navigatedDocNumber);
-                // The attachment count is keyed by _tempGuid, which LoadDocument sets to the
-                // loaded document number.
-                SetAttachedFiles(_tempGuid);
+                // The attachment count is keyed by the navigated document number, which
+                // LoadDocument also stores in _tempGuid.
+                SetAttachedFiles(navigatedDocNumber);
             }
             catch (Exception)
             {
