@@ -704,14 +704,10 @@ namespace Palladium.ViewModels.AccountsReceivable.Maintenance
                             GetTradeDiscountMatrixExclusion(SelectedTradeDiscountMatrixType.MatrixID);
                             StartDate = SelectedTradeDiscountMatrixType.StartDate;
                             EndDate = SelectedTradeDiscountMatrixType.FinishDate;
-                            IsInactive = SelectedTradeDiscountMatrixType.Inactive;
+                            IsInactiveType = SelectedTradeDiscountMatrixType.Inactive;
                             tradeDiscountMatrixEntity.TradeDiscountMatrixTypes = new TradeDiscountMatrixTypesEntity();
-                            // The period's MatrixID is taken from the first row of
-                            // MatrixTypeEntities, not from the selected period. It only matches
-                            // when the first listed period is the one being edited.
-                            // MatrixTypeEntities must not be empty, or an exception is thrown and
-                            // shown.
-                            tradeDiscountMatrixEntity.TradeDiscountMatrixTypes.MatrixID = MatrixTypeEntities[0].MatrixID;
+                            // The period's MatrixID is taken from the selected period.
+                            tradeDiscountMatrixEntity.TradeDiscountMatrixTypes.MatrixID = SelectedTradeDiscountMatrixType.MatrixID;
                             MatrixID = tradeDiscountMatrixEntity.TradeDiscountMatrixTypes.MatrixID;
                             FormType = "Edit";
                         }
@@ -949,6 +945,7 @@ namespace Palladium.ViewModels.AccountsReceivable.Maintenance
                     // IsFromcopy is passed to the data layer. Only CopyTradeDiscMatrixType sets it
                     // to true, and the Add and Cancel paths reset it.
                     await _tradeDiscountMatrixdb.AddTradeDiscountMatrix(tradeDiscountMatrixEntity, IsFromcopy);
+                    InventoryInclusionExclusionEntities = null;
                 }
                 // The period list is reloaded without waiting for the reload to finish, because
                 // GetTradeDiscountMatrixTypes is async void. Validation runs right after it,
@@ -1775,12 +1772,11 @@ namespace Palladium.ViewModels.AccountsReceivable.Maintenance
                         if (MatrixTypeEntities.IndexOf(item) + 1 != ColumnCount)
                         {
 
-                            // A period only counts as overlapping if this start or end date falls
-                            // inside another period. A new period that fully encloses an existing
-                            // one, for example 1 to 31 around 10 to 20, is not caught here. A
-                            // stored period with a null FinishDate never matches either
-                            // comparison.
-                            if (StartDate >= item.StartDate && StartDate <= item.FinishDate)
+                            // A period counts as overlapping if this start or end date falls
+                            // inside another period, or if it fully encloses another period, for
+                            // example 1 to 31 around 10 to 20. A stored period with a null
+                            // FinishDate never matches these comparisons.
+                            if ((StartDate >= item.StartDate && StartDate <= item.FinishDate) || (StartDate <= item.StartDate && EndDate >= item.FinishDate))
                             {
                                 // Periods are numbered here by their one-based position in
                                 // MatrixTypeEntities. That list is ordered by StartDate, so the
