@@ -524,19 +524,16 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 try
                 {
-                    // The browse path fires EventCloseForm before validating the extension. It
-                    // also fires again at the end of the method, so listeners can be called more
-                    // than once for a single OK.
-                    if (IsFileBrowserChecked == true && !String.IsNullOrEmpty(FileName))
+                    // Both paths validate the file first, and EventCloseForm fires once at the end
+                    // of the method.
+                    if (IsFileBrowserChecked == true)
                     {
-                        if (EventCloseForm != null)
-                            EventCloseForm(isOk);
                         if (string.IsNullOrEmpty(FileName))
                         {
                             throw new ImportArgumentException(SystemVariables.NoMailSelectedError);
                         }
-                        // The browse path accepts .xlsm as well as .txt, .xls, .xlsx and .csv. The
-                        // mailbox path below does not accept .xlsm.
+                        // The browse path accepts .xlsm as well as .txt, .xls, .xlsx and .csv, and
+                        // so does the mailbox path below.
                         if (!(Path.GetExtension(FileName).ToLower() == ".txt" || Path.GetExtension(FileName).ToLower() == ".xls" || Path.GetExtension(FileName).ToLower() == ".xlsx" || Path.GetExtension(FileName).ToLower() == ".xlsm" || Path.GetExtension(FileName).ToLower() == ".csv"))
                         {
                             throw new ImportArgumentException(SystemVariables.AttachmentFileError);
@@ -549,14 +546,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                         if (SelectedlvwMailsData1 != null && SelectedlvwMailsData1.Tag != string.Empty && !string.IsNullOrWhiteSpace(SelectedlvwMailsData1.Tag))
                         {
                             FileName = SelectedlvwMailsData1.Tag;
-                            if (EventCloseForm != null)
-                                EventCloseForm(isOk);
                         }
                         if (string.IsNullOrEmpty(FileName))
                         {
                             throw new ImportArgumentException(SystemVariables.NoMailSelectedError);
                         }
-                        if (!(Path.GetExtension(FileName).ToLower() == ".txt" || Path.GetExtension(FileName).ToLower() == ".xls" || Path.GetExtension(FileName).ToLower() == ".xlsx" || Path.GetExtension(FileName).ToLower() == ".csv"))
+                        if (!(Path.GetExtension(FileName).ToLower() == ".txt" || Path.GetExtension(FileName).ToLower() == ".xls" || Path.GetExtension(FileName).ToLower() == ".xlsx" || Path.GetExtension(FileName).ToLower() == ".xlsm" || Path.GetExtension(FileName).ToLower() == ".csv"))
                         {
                             throw new ImportArgumentException(SystemVariables.AttachmentFileErrorForMailBox);
                         }
@@ -565,9 +560,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                 catch (Exception e)
                 {
                     ErrorDialog.ShowDialog(e);
+                    return;
                 }
             }
-            // Runs on both OK and Cancel, and also after a validation error has been shown.
+            // Runs on both OK and Cancel, but not after a validation error has been shown.
             if (EventCloseForm != null)
                 EventCloseForm(isOk);
         }
@@ -577,7 +573,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// </summary>
         private void ChooseFileClick()
         {
-            if (openDialog.ShowDialog() == DialogResult.OK)
+            if (openDialog != null && openDialog.ShowDialog() == DialogResult.OK)
             {
                 FileName = openDialog.FileName;
                 FileNameWithoutPath = Path.GetFileName(openDialog.FileName);
@@ -801,6 +797,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // mailbox is read or refreshed.
                 if (pop3Client.Connected)
                     pop3Client.Disconnect();
+                LvwMailsData1.Clear();
 
                 pop3Client.Connect(SMTP, SMTPPort, IsSMTPRequiresSSL);
                 // Without authentication turned on, the sender address is sent as the user name
@@ -843,9 +840,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                             lvi.SubItems.Add(msg.Headers.Subject);
 
                             string attchmentSavePath = GetAttachmentSavePath(msg.FindAllAttachments()[0].FileName);
-                            // An earlier attachment with the same name is deleted and replaced, so
-                            // two messages whose attachments share a name end up pointing at one
-                            // file holding the last content saved.
+                            attchmentSavePath = Path.Combine(Path.GetDirectoryName(attchmentSavePath), i + "_" + Path.GetFileName(attchmentSavePath));
+                            // The saved name is prefixed with the message number, so messages whose
+                            // attachments share a name keep separate files. An earlier file with the
+                            // same saved name is deleted and replaced.
                             if (File.Exists(attchmentSavePath))
                             {
                                 File.Delete(attchmentSavePath);
@@ -936,7 +934,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             LvwMailsData1.Clear();
             // OK stays off until a listed mail is selected.
             IsOkEnabled = false;
-            if (dicMailItems != null && dicMailItems.ContainsKey(strNode))
+            if (dicMailItems != null && strNode != null && dicMailItems.ContainsKey(strNode))
             {
                 List<Outlook.MailItem> MailsObj = dicMailItems[strNode];
                 if (MailsObj != null)
