@@ -536,7 +536,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             decimal financeChargeRate = new decimal();
             try
             {
-                _paymentPlan.InstallSaleTaxCode = 4;
                 financeChargeRate = await _paymentPlanDB.GetTaxRate(_paymentPlan.InstallSaleTaxCode.ToString());
             }
             catch (Exception ex)
@@ -613,9 +612,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         
         private void RecordClick()
         {
-            // These two flags block a second click while a save is running. Because FileRecord is
-            // async void, the finally block clears them when FileRecord first awaits, not when the
-            // save ends.
+            // These two flags block a second click while a save is running. FileRecord clears them
+            // when it finishes.
             if (_isRecordInProgress || (_recordButtonTag == SystemVariables.RecordTag))
                 return;
 
@@ -629,9 +627,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
-            }
-            finally
-            {
                 _isRecordInProgress = false;
                 _recordButtonTag = string.Empty;
             }
@@ -653,7 +648,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 else
                 {
-                    await _paymentPlanDeposit.LoadTheForm(Convert.ToDecimal(DepositValueText), Convert.ToDecimal(TotalValueText) + Convert.ToDecimal(_paymentPlan.InterestRate), true, true, _invNumber, _customerName, false, true, _currency);
+                    await _paymentPlanDeposit.LoadTheForm(Convert.ToDecimal(DepositValueText), Convert.ToDecimal(TotalValueText) + Convert.ToDecimal(InterestValueText), true, true, _invNumber, _customerName, false, true, _currency);
                     if (EventOpenPaymentPlanDeposit != null)
                     {
                         // The subscriber's answer decides whether the plan is saved. With no
@@ -727,7 +722,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         Tmp_paymentPlan.FcPrtnF = 0;
                         Tmp_paymentPlan.FcLastPrtnF = 0;
                     }
-                    Tmp_paymentPlan.InterestRate = InsuranceRateText;
+                    Tmp_paymentPlan.InterestRate = InterestRateText;
                     Tmp_paymentPlan.InstallmentPeriod = Convert.ToInt32(PeriodValueText);
                     Tmp_paymentPlan.FirstInstallmentDate = Convert.ToDateTime(dateVal);
                     
@@ -747,6 +742,11 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+            }
+            finally
+            {
+                _isRecordInProgress = false;
+                _recordButtonTag = string.Empty;
             }
         }
 
