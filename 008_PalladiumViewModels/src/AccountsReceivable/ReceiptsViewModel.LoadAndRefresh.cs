@@ -456,10 +456,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // against the schedule.
                 payments -= paymentPlanEntity.Deposit;
                 // Within the plan, the amount that should have been paid is periods × installment.
-                // Past the end, the final period uses the last installment instead. For example,
-                // period 13 of a 12-period plan at 100, with a last installment of 150, gives 12 ×
-                // 100 + 150 = 1350.
-                should = periodToProcess <= this.paymentPlanEntity.InstallmentPeriod ? periodToProcess * this.paymentPlanEntity.InstallmentAmount : (periodToProcess - 1) * this.paymentPlanEntity.InstallmentAmount + this.paymentPlanEntity.LastInstallment;
+                // Past the end, it is the whole contract, whose final period uses the last
+                // installment. For example, period 13 or later of a 12-period plan at 100, with a
+                // last installment of 150, gives 11 × 100 + 150 = 1250.
+                should = periodToProcess <= this.paymentPlanEntity.InstallmentPeriod ? periodToProcess * this.paymentPlanEntity.InstallmentAmount : (this.paymentPlanEntity.InstallmentPeriod - 1) * this.paymentPlanEntity.InstallmentAmount + this.paymentPlanEntity.LastInstallment;
                 amountDue = should - payments + penaltyArrears;
             }
             catch (Exception ex)
@@ -611,14 +611,14 @@ namespace Palladium.ViewModels.AccountsReceivable
         }
 
         /// <summary>
-        /// Same month count as nAccountingPeriod, but a partly elapsed month adds one instead of
-        /// subtracting. For example, 15 January to 10 March gives 2 + 1 = 3. A negative result is
-        /// clamped to 0.
+        /// Same month count as nAccountingPeriod, but the month in progress counts once its day is
+        /// reached. For example, 15 January to 15 March gives 2 + 1 = 3, and to 14 March gives 2.
+        /// A negative result is clamped to 0.
         /// </summary>
         public int nAccountingPeriodUp(DateTime Date1, DateTime Date2)
         {
             var dateInterval = ((Date2.Year - Date1.Year) * 12) + Date2.Month - Date1.Month;
-            if (Date2.Day < Date1.Day)
+            if (Date2.Day >= Date1.Day)
             {
                 dateInterval += 1;
             }
@@ -720,9 +720,9 @@ namespace Palladium.ViewModels.AccountsReceivable
             this.CustNumber = this.CustomerName;
             this.CustName = this._custDesc;
             this.CustLookUPVisible = false;
+            this.RefreshForm();
             this.LoadCustExchangeRate();
             this.LoadBankExchangeRate();
-            this.RefreshForm();
         }
         public async void ReverseClick()
         {
