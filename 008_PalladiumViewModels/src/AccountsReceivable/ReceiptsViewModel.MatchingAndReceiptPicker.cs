@@ -392,11 +392,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                     else
                     {
                         // For a negative receipt the bound is mirrored: the total may not go below
-                        // CustReceiptAmt, and the row is reset using ReceiptAmtWHT plus the
+                        // CustReceiptAmt, and the row is reset to ReceiptAmtWHT less the
                         // rollover and deposit.
                         if (WHTestAmt < CustReceiptAmt)
                         {
-                            CustomersListBinding[row].ReceiptAmount = ReceiptAmtWHT + (WHRollOver + DepositValue);
+                            CustomersListBinding[row].ReceiptAmount = ReceiptAmtWHT - (WHRollOver + DepositValue);
                         }
                     }
                 }
@@ -481,8 +481,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// </summary>
         public void AfterReceiptPicked()
         {
-            // Marks the form as loading and posted before the load starts. LoadRC is async void,
-            // so the attachment lookup below runs before its awaited data has arrived.
+            // Marks the form as loading and posted before the load starts. LoadRC refreshes the
+            // attachment count once it has set SourceDoc.
             _isLoading = _isPosted = true;
 
             if (_isAllowReceiptOnSalesOrder == true)
@@ -493,12 +493,6 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 LoadRC(_payIDLoaded, "");
             }
-            // SourceDoc may still hold the previous record's value here because the async load has
-            // not finished.
-            _tempGuid = SourceDoc;
-            FileBrowserViewModel fileBrowserViewModel = new FileBrowserViewModel(FileBrowserTransactionTypes.ReceiptPaymentsForm, _tempGuid);
-            FileCount = fileBrowserViewModel.AttachmentCount;
-
         }
 
         /// <summary>
@@ -598,11 +592,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 }
 
-                // This percentage assignment is overwritten straight away by the amount below.
-                // WithholdTax therefore holds the stored amount when it is used later in the
+                // The amount assignment below is replaced straight away by the percentage.
+                // WithholdTax therefore holds the stored percentage when it is used later in the
                 // grossing-up and per-line formulas.
-                WithholdTax = customerPayEntity.WHPerc;
-
                 if (isForeign == false)
                 {
                     WithholdTax = customerPayEntity.WHAmt;
@@ -611,6 +603,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     WithholdTax = customerPayEntity.WHAmtF;
                 }
+
+                WithholdTax = customerPayEntity.WHPerc;
 
                 CustNumber = b;
                 AccountDesc = await _salesDB.GetAccountDesc(NorreLio.Palladium.Common.Settings.mSysFunctions.GetAccountNumber(Account));
@@ -756,9 +750,6 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
 
                     receiptsCustomerEntity.LngID = item.LngID;
-                    // ActHomeAmt is replaced by the transaction type code here, overriding the
-                    // values set in both branches above.
-                    receiptsCustomerEntity.ActHomeAmt = (decimal)item.TransactionType;
                     receiptsCustomerEntity.TransType = (int)item.TransactionType;
 
                     try
@@ -775,6 +766,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
 
                 _tempGuid = SourceDoc;
+                FileBrowserViewModel fileBrowserViewModel = new FileBrowserViewModel(FileBrowserTransactionTypes.ReceiptPaymentsForm, _tempGuid);
+                FileCount = fileBrowserViewModel.AttachmentCount;
 
 
             }
