@@ -454,6 +454,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             {
                                 temp.TaxAmount = WithholdTaxAmt;
                             }
+
+                            taxLinePickerViewModel.TaxLineList.Add(temp);
                         }
                     }
                 }
@@ -471,7 +473,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         if (taxLinePickerViewModel.TaxLineList != null && taxLinePickerViewModel.TaxLineList.Count > 0)
                         {
-                            lTaxLine.get_DetailLine(i).EnterTaxAmount = taxLinePickerViewModel.TaxLineList[i+1].TaxAmount;
+                            lTaxLine.get_DetailLine(i).EnterTaxAmount = taxLinePickerViewModel.TaxLineList[i].TaxAmount;
                         }
                     }
 
