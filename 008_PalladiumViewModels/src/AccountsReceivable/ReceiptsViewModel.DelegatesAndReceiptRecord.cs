@@ -323,10 +323,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                         }
 
-                        EventOpenTaxLinePickerForm();
+                        if (!EventOpenTaxLinePickerForm()) return;
                         // Whatever amounts the user left in the picker are written back by
-                        // position into each detail line as entered tax. The picker's return value
-                        // is not checked, so the amounts are copied back however it was closed.
+                        // position into each detail line as entered tax. A cancelled picker ends
+                        // the record before any amounts are copied back.
                         if (taxline != null && taxline.Count > 0)
                         {
                             for (int i = 0; i < taxline.Count; i++)
