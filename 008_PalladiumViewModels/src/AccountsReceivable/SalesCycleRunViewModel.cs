@@ -237,6 +237,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public async void RunSalesCycle()
         {
+            IsRunEnabled = false;
             #region ValidationCode
             try
             {
@@ -246,6 +247,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 ErrorDialog.ShowDialog(ex);
+                IsRunEnabled = true;
                 return;
             }
            
@@ -254,6 +256,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             if (InvoiceItemsEntities.Count == 0)
             {
                 MessageBox.Show(SystemVariables.SCRItemNotFound, SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxImage.Warning);
+                IsRunEnabled = true;
                 return;
             }
             #endregion
@@ -391,12 +394,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 else
                                 {
                                     // With the print-and-email choice, no delivery flag is
-                                    // written. Because this returns, only the first successful
-                                    // invoice is created; the run is then marked as done and the
-                                    // remaining customers are never reached.
+                                    // written, so the invoice stays in both batches; the run
+                                    // goes on with the next customer.
                                     salesViewModel.CloseForm();
-                                    this.UpdateLastRun();
-                                    return;
+                                    continue;
                                 }
                                 
                                 await _salesCycleRunDB.UpdateDeliveryMethod(salesViewModel.DocNumber, bDelMethod);
@@ -419,19 +420,20 @@ namespace Palladium.ViewModels.AccountsReceivable
                 _currentEntity.ImageIndex = 2;
                 _currentEntity.InvoiceAmount = ex.Message;
                 Run = "Continue";
+                IsRunEnabled = true;
                 return;
             }
 
             this.UpdateLastRun();
+            IsRunEnabled = true;
         }
 
         private async void UpdateLastRun()
         {
             try
             {
-                // The run time is saved only after the loop finishes without an exception, or
-                // after the print-and-email early return. A run stopped by an error does not
-                // update it.
+                // The run time is saved only after the loop finishes without an exception. A run
+                // stopped by an error does not update it.
                 await _salesCycleRunDB.UpdateRunTime(CycName);
                 IsRunVisible = false;
                 Cancel = "Exit";
