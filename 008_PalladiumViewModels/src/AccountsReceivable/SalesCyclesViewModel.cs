@@ -566,7 +566,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // number of removed rows is reported to the user in the message.
                 foreach ( UserPickerSalesCyclesEntity user in UserPickerSalesCyclesEntities.ToList())
                 {
-                    if (user.IsActive)
+                    if (!user.IsActive)
                     {
                         UserPickerSalesCyclesEntities.Remove(user);
                         removedRowsCount++;

@@ -75,7 +75,7 @@ namespace Palladium.Views.AccountsReceivable
                 {
                     _salesCyclesViewModel.UserPickerSalesCycles(customerPickerViewModel.SelectedCustomerEntity[i].CustName,
                                                                 customerPickerViewModel.SelectedCustomerEntity[i].CustDesc,
-                                                                customerPickerViewModel.SelectedCustomerEntity[i].IsInActive);
+                                                                !customerPickerViewModel.SelectedCustomerEntity[i].IsInActive);
                 }
                 return true;
             }
