@@ -413,6 +413,8 @@ namespace Palladium.ViewModels.AccountsReceivable
             IsQuotesGridVisible = false;
             IsBarManagerVisible = false;
             IsBarRowVisible = false;
+            IsEmailVisible = true;
+            IsEmailBtnVisible = true;
             // CustomerNumber is assigned before the first await inside this call. So the query
             // below already sees the new customer even though the description itself loads later.
             GetCustomerDescription(_custName);
@@ -537,10 +539,17 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             CustomerNumber = customerNumber;
           
-            _getCustomerDescription = await _salesDocInfoDB.GetCustomerDescription(CustomerNumber);
+            try
+            {
+                _getCustomerDescription = await _salesDocInfoDB.GetCustomerDescription(CustomerNumber);
 
-            Currency = _getCustomerDescription.Currency;
-            CustDescription = _getCustomerDescription.Description;
+                Currency = _getCustomerDescription.Currency;
+                CustDescription = _getCustomerDescription.Description;
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         public void CollapseExpandAll()
@@ -789,7 +798,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // A fresh list per invoice stops attachments from an earlier
                                 // invoice being added again.
                                 pODPathList = new List<string>();
-                                CreatePODFiles(docNumber);
+                                await CreatePODFilesTask(docNumber);
                                 foreach (string attachmentFile in pODPathList)
                                 {
                                     reportList.Add(attachmentFile);
@@ -879,7 +888,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             if (IsAttachPods)
                             {
                                 pODPathList = new List<string>();
-                                CreatePODFiles(docNumber);
+                                await CreatePODFilesTask(docNumber);
                                 foreach (string attachmentFile in pODPathList)
                                 {
                                     reportList.Add(attachmentFile);
@@ -894,7 +903,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
 
-                if (reportList.Count > 0)
+                if (reportList.Count > 1)
                 {
                     Email email = new Email();
                     // Everything collected goes out in one email to the customer's stored address,
@@ -903,7 +912,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 else
                 {
-                    // Raised only when nothing at all was queued for attaching.
+                    // Raised only when no invoice was queued for attaching.
                     throw new InvalidUserOperationException(SystemVariables.NoSalesDocToEmail);
                 }
             }
@@ -917,6 +926,11 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// Writes each POD file stored for a document to disk and records the paths in pODPathList.
         /// </summary>
         public async void CreatePODFiles(string documentNumber)
+        {
+            await CreatePODFilesTask(documentNumber);
+        }
+
+        private async System.Threading.Tasks.Task CreatePODFilesTask(string documentNumber)
         {
             try
             {
