@@ -718,6 +718,7 @@ namespace Palladium.Common.Shared
         public const string WQuoteNumber = "Quote";
         public const string WarehouseInfo = "Location: {0}  Bin: {1}  On Hand: {2}  Available: {3}  Allocated: {4}  Ordered: {5}  Reserved: {6}  Picked: {7}";
         public const string WarehouseInformation = "Location: {0}  Bin: {1}  On Hand: {2}  Available: {3}  Allocated: {4}";
+        public const string WidthNotZero = "The width on line {0} cannot be zero.";
         public const string WorkshopTechnicianInfo = "Workshop technician information.";
         public const string WrongInternalAssetPrice = "Wrong internal asset price: {0}.";
         public static string crmTaskListingLayoutPath

@@ -421,11 +421,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                     return;
                 }
 
-                result = _parcelDetailData.Where(p => p.Length == 0.00M).FirstOrDefault();
+                result = _parcelDetailData.Where(p => p.Width == 0.00M).FirstOrDefault();
                 if (result != null)
                 {
                     lineNo = _parcelDetailData.IndexOf(result);
-                    MessageBox.Show(string.Format(SystemVariables.LengthNotZero, lineNo), SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation);
+                    MessageBox.Show(string.Format(SystemVariables.WidthNotZero, lineNo), SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation);
                     return;
                 }
 
