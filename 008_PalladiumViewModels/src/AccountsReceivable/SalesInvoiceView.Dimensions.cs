@@ -191,7 +191,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 try
                 {
                     context.Login(erpUser, erpPassword);
-                    success = false;
+                    success = true;
 
                     Palladium.ViewModels.AcumaticaWebReference.SO301000Content content = context.SO301000GetSchema();
 
@@ -447,8 +447,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 _deliveryCost = totalDelAmount;
                 totalVAT += totalDelVAT;
-                // VAT is added onto the existing _vat rather than replacing it.
-                _vat += totalVAT;
+                // VAT replaces the existing _vat.
+                _vat = totalVAT;
 
                 _total = totalAmount + totalVAT + totalDelAmount;
                 // The discount percentage can only be edited when there is an amount and no
@@ -572,7 +572,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         if (receiverCell.Trim().Length == 0)
                         {
                             errorDataCheck = true;
-                            errorText = errorText + "Phone Number";
+                            errorText = errorText + "Phone Number,";
                         }
                         // The comma list is rejoined with "and" before the last name. For example,
                         // "Street1,City," splits into three parts and becomes "Street1 and City".
@@ -638,6 +638,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     _isApplyToAllLines = true;
                 }
 
+                var previousSalesPerson = _selectedSalesPersonTag;
                 bool invalidLogin;
                 do
                 {
@@ -651,7 +652,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     if (!isValidUser)
                     {
                         //restore previous salesperson
-                        SelectedSalesPerson = _selectedSalesPersonTag;
+                        _selectedSalesPersonTag = previousSalesPerson;
+                        SelectedSalesPerson = previousSalesPerson;
                         _isAbnormalExit = true;
                         return;
                     }
@@ -660,11 +662,11 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     // A wrong password clears the entry and loops back to show the dialog again,
                     // until it matches or the user cancels.
-                    if (!CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
+                    if (!CommonFunctions.PasswordMatches(authorizationVM.Password, authorizationVM.SelectedUser.Password))
                     {
                         MessageBox.Show(SystemVariables.PasswordFailure,
                             SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
-                        _authorizationViewModel.Password = null;
+                        authorizationVM.Password = null;
                         invalidLogin = true;
                     }
 
