@@ -76,7 +76,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 PaymentList = new ObservableCollection<TenderTypesEntity>(payTypes);
                 // When several tender types are flagged as account, the last one in the list
                 // becomes OnAccount.
-                OnAccount = PaymentList.Where(p => p.IsAccount).LastOrDefault().Name;
+                OnAccount = PaymentList.Where(p => p.IsAccount).LastOrDefault()?.Name;
                 SelectedPayment = PaymentList.FirstOrDefault().Name;
 
                 if (!SystemVariables.PL_VoucherIntegrationDisabled)
@@ -109,7 +109,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     // With InvRec off, payment is locked to the account tender and the payment
                     // controls are disabled and hidden.
-                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault().Name;
+                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault()?.Name;
                     IsPaymentEnabled = false;
                     IsToolPaymentVisible = false;
                 }
@@ -123,7 +123,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         // Example: G1, A, G2 gives G1, A.
                         var exist = false;
                         await _formDocSets.LoadData(false, PL_INV_SO_DocType.SALES_INVOICE, true, false);
-                        for (int i = 0; i < _formDocSets.Count - 1; i++)
+                        for (int i = 0; i < _formDocSets.Count; i++)
                         {
                             if (!_formDocSets[i].GlobalDoc)
                             {
@@ -211,7 +211,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     case ARSalesType.LaybyPaid:
                         exist = false;
                         await _formDocSets.LoadData(false, PL_INV_SO_DocType.SALES_ORDER, true, false);
-                        for (int i = 0; i < _formDocSets.Count - 1; i++)
+                        for (int i = 0; i < _formDocSets.Count; i++)
                         {
                             if (!_formDocSets[i].GlobalDoc)
                             {
@@ -261,7 +261,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     case ARSalesType.LayBuild:
                         exist = false;
                         await _formDocSets.LoadData(false, PL_INV_SO_DocType.CREDIT_REQUEST, true, false);
-                        for (int i = 0; i < _formDocSets.Count - 1; i++)
+                        for (int i = 0; i < _formDocSets.Count; i++)
                         {
                             if (!_formDocSets[i].GlobalDoc)
                             {
@@ -312,7 +312,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     case ARSalesType.Quote:
                         exist = false;
                         await _formDocSets.LoadData(false, PL_INV_SO_DocType.SALES_QUOTE, true, false);
-                        for (int i = 0; i < _formDocSets.Count - 1; i++)
+                        for (int i = 0; i < _formDocSets.Count; i++)
                         {
                             if (!_formDocSets[i].GlobalDoc)
                             {
