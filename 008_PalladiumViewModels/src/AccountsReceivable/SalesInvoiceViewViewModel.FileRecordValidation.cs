@@ -742,9 +742,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     {
                                         break;
                                     }
-                                    // The chosen user's name is stored before the password check,
-                                    // so after a failed attempt it holds the last user tried until
-                                    // a password matches.
+                                    // The chosen user's name is stored before the password check
+                                    // and is cleared again after a failed attempt.
                                     strAuthUser = _authorizationViewModel.SelectedUser.UserName;
                                     if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                     {
@@ -752,6 +751,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     }
                                     System.Windows.Forms.MessageBox.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation);
                                     _authorizationViewModel.Password = null;
+                                    strAuthUser = string.Empty;
                                 }
                                 // Each approval adds one tracking entry. Recording the same
                                 // invoice again after another approval adds another entry to
