@@ -368,7 +368,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         // A non-numeric or empty cell throws FormatException here. The outer
                         // handler shows it, and rows already added stay in both collections.
                         tmp_row["Quantity"] = Convert.ToDecimal(_originalTable.Rows[i]["Quantity"].ToString());
-                        tmp_row["Unit"] = Convert.ToDecimal(_originalTable.Rows[i]["Unit"].ToString());
+                        tmp_row["Unit"] = _originalTable.Rows[i]["Unit"].ToString();
                         tmp_row["Price"] = Convert.ToDecimal(_originalTable.Rows[i]["Price"].ToString());
                         tmp_row["Tax"] = Convert.ToDecimal(_originalTable.Rows[i]["Tax"].ToString());
                         tmp_row["Amount"] = Convert.ToDecimal(_originalTable.Rows[i]["Amount"].ToString());

@@ -211,7 +211,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         _paymentPlanViewModel.isSalesQuote = true;
                                     }
 
-                                    _paymentPlanViewModel.LoadTheForm(new DataTable(), _paymentPlanDepositViewModel, Total, multiCurrency, CustomerCurrencyCode, exchRate);
+                                    _paymentPlanViewModel.LoadTheForm(dtblSalesDetails, _paymentPlanDepositViewModel, Total, multiCurrency, CustomerCurrencyCode, exchRate);
                                     _paymentPlanViewModel.SetTermParameters(_period, _dateStatCalc);
                                     _paymentPlanViewModel.SetCategoryParameters(_defDep, _defIns, _defFinCharge, _installSaleTaxCode);
                                     _paymentPlanViewModel.SetReportParameters(CustDesc, ShipDescription, DocNumber, DocumentDate, Reference, CustName, VATNoText, SelectedSalesPerson);
@@ -669,7 +669,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 salesInvoiceViewViewModel.SelectedSalesPerson = SelectedSalesPerson;
 
                 salesInvoiceViewViewModel.CalcTotals(false);
-                FileRecordClick();
+                salesInvoiceViewViewModel.FileRecordClick();
             }
             catch (Exception ex)
             {
