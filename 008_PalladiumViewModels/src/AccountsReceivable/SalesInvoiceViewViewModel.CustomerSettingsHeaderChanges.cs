@@ -599,15 +599,19 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// </summary>
         public async void GetCODTerms(bool loadCombosButDontSet)
         {
+            try
+            {
             IEnumerable<string> terms = await _commonAccessDB.GetTerms();
 
             _CODTermNames = new List<string>(terms);
 
-            // A new CoOptEntity replaces _defaultSalesPersons with ARDefSP set to false. So the
-            // salesperson always comes from the customer lookup here, and the else branch never
-            // runs.
-            _defaultSalesPersons = new CoOptEntity();
-            _defaultSalesPersons.ARDefSP = false;
+            // A new CoOptEntity with ARDefSP set to false is created only when no options were
+            // loaded, so the loaded company options decide where the salesperson comes from.
+            if (_defaultSalesPersons == null)
+            {
+                _defaultSalesPersons = new CoOptEntity();
+                _defaultSalesPersons.ARDefSP = false;
+            }
 
             if (_defaultSalesPersons.ARDefSP == false)
             {
@@ -631,8 +635,8 @@ namespace Palladium.ViewModels.AccountsReceivable
             if (_userCenterId != null)
             {
                 _isProfitCenterAutoAssign = true;
-                // Guid.Parse throws when the stored center ID is not a GUID. Nothing here catches
-                // it.
+                // Guid.Parse throws when the stored center ID is not a GUID. The catch at the end
+                // of this method handles it.
                 _profitCenterUID = Guid.Parse(_userCenterId);
             }
 
@@ -807,7 +811,11 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 _tradeDiscountList = new List<TradeDiscountsEntity>(tradeDiscountsEntities);
             }
-
+            }
+            catch (Exception exception)
+            {
+                ErrorDialog.ShowDialog(exception, false);
+            }
         }
         #endregion
     }
