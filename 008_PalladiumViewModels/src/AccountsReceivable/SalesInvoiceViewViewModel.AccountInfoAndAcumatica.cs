@@ -119,7 +119,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     if (!string.IsNullOrEmpty(_salesPerson))
                     {
-                        SelectedSalesPerson = SalesPersonsList.Contains(_defaultSalesPersonName) ? _defaultSalesPersonName : null;
+                        SelectedSalesPerson = SalesPersonsList.Contains(_salesPerson) ? _salesPerson : null;
                     }
                 }
                 else if (HelperClasses.CommonProperties.PL_oCurrentUser.ARDefaultSalesPerson.Length > 0)
@@ -150,7 +150,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
             await PopulateCustomerDeliveryMethods();
 
-            RetrieveCustomerLocation();
+            await LoadCustomerLocationsAsync();
 
             SetVATNumber();
 
@@ -318,7 +318,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     // The tender's account is shown only if the user passes the GL access check.
                     // Otherwise the placeholder is shown with no description.
-                    if (await accountSecurity.GLAccountAccess(AccountNumber, HelperClasses.CommonProperties.PL_oCurrentUser.UserName))
+                    if (await accountSecurity.GLAccountAccess(_accNumber, HelperClasses.CommonProperties.PL_oCurrentUser.UserName))
                     {
                         AccountNumber = _accNumber;
                         AccountDescription = _accDesc;
@@ -521,6 +521,11 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         #region Functions
         public async void RetrieveCustomerLocation()
+        {
+            await LoadCustomerLocationsAsync();
+        }
+
+        private async Task LoadCustomerLocationsAsync()
         {
             DeliveryLocationList = new ObservableCollection<CustomerLocEntity>();
             // The default entry is always index 0 and is added before the await, so it exists as
