@@ -731,6 +731,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // times when there are no rows.
                     if (tempDocDT != null || tempDocDT.Count > 0)
                     {
+                        var isDeliveryCostListCreated = false;
                         foreach (var item in tempDocDT)
                         {
                             if (item.DiscountTax)
@@ -749,10 +750,14 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     TaxCode = item.TaxCode
                                 };
                                 costItem.DeliveryCost = !isForeign ? item.PriceEaInc : item.EaIncTaxF;
-                                // The delivery-cost list is replaced for every delivery-cost row.
-                                // Only the last such row of the invoice remains. In the quote
+                                // The delivery-cost list is replaced at the first delivery-cost row,
+                                // and later rows of the invoice are appended to it. In the quote
                                 // branch, rows are appended to the existing list instead.
-                                _deliveryCostViewModel.DeliveryCostList = new ObservableCollection<DeliveryCostsEntity>();
+                                if (!isDeliveryCostListCreated)
+                                {
+                                    _deliveryCostViewModel.DeliveryCostList = new ObservableCollection<DeliveryCostsEntity>();
+                                    isDeliveryCostListCreated = true;
+                                }
                                 _deliveryCostViewModel.DeliveryCostList.Add(costItem);
                             }
                             else
@@ -1044,22 +1049,25 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // This is overwritten on each pass, so the view-images button reflects only
                     // the last line, not whether any line has images.
                     IsViewImagesEnabled = item.ImageCount > 0;
-                    // Only the first dimension row for each line number is used. Each line that
-                    // has one gets a fresh DimensionGUID that links it to its profile.
-                    var tempDimension = tempDimensions.Where(x => x.DocLineNo == item.LineNumber).FirstOrDefault();
-                    if (tempDimension is object)
+                    // All dimension rows for each line number are loaded into its profile. Each
+                    // line that has any gets a fresh DimensionGUID that links it to its profile.
+                    var lineDimensions = tempDimensions.Where(x => x.DocLineNo == item.LineNumber).ToList();
+                    if (lineDimensions.Count > 0)
                     {
                         item.DimensionGUID = Guid.NewGuid();
                         var lineDimensionProfileEntity = new LineDimensionProfileEntity();
                         lineDimensionProfileEntity.DocGUID = item.DimensionGUID;
-                        var dimensionsEntity = new DimensionsEntity();
-                        dimensionsEntity.LineNo = tempDimension.DimLineNo;
-                        dimensionsEntity.ColNo = tempDimension.DimColNo;
-                        dimensionsEntity.Value = tempDimension.Value;
-                        dimensionsEntity.ColHeading = tempDimension.DimColHeading;
-                        dimensionsEntity.Visible = tempDimension.IsVisible;
-                        dimensionsEntity.AllowEditing = tempDimension.IsAllowEditing;
-                        lineDimensionProfileEntity.ProfileItems.Add(dimensionsEntity);
+                        foreach (var tempDimension in lineDimensions)
+                        {
+                            var dimensionsEntity = new DimensionsEntity();
+                            dimensionsEntity.LineNo = tempDimension.DimLineNo;
+                            dimensionsEntity.ColNo = tempDimension.DimColNo;
+                            dimensionsEntity.Value = tempDimension.Value;
+                            dimensionsEntity.ColHeading = tempDimension.DimColHeading;
+                            dimensionsEntity.Visible = tempDimension.IsVisible;
+                            dimensionsEntity.AllowEditing = tempDimension.IsAllowEditing;
+                            lineDimensionProfileEntity.ProfileItems.Add(dimensionsEntity);
+                        }
                         DimensionsList.Add(lineDimensionProfileEntity);
                     }
                 }
