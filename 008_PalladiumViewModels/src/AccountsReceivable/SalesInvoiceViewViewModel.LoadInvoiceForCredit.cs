@@ -441,7 +441,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             clTaxExemptions ItemExemptions = new clTaxExemptions();
 
                             var tInvName = new List<string>(await _commonAccessDB.GetTaxInvName(itemSale.Number));
-                            ItemExemptions.Add(tInvName.ToString());
+                            foreach (var invName in tInvName)
+                                ItemExemptions.Add(invName);
 
                             clTaxLine cl = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref ItemExemptions);
                             cl.InputTaxCode = itemSale.TaxCode;
