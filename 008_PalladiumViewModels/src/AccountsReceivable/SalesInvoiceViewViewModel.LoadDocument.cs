@@ -775,14 +775,6 @@ namespace Palladium.ViewModels.AccountsReceivable
                             delCost.TaxCode = item.TaxCode;
                             delCost.DeliveryCost = isForeign ? item.EaIncTaxF : item.PriceEaInc;
                             _deliveryCostViewModel.DeliveryCostList.Add(delCost);
-
-                            // On saved documents, each delivery-cost row also removes the last
-                            // grid line added so far. On an empty collection, RemoveAt(-1) throws,
-                            // and the outer catch clears the form.
-                            if (SalesEntities != null)
-                            {
-                                SalesEntities.RemoveAt(SalesEntities.Count - 1);
-                            }
                             continue;
 
                         }
@@ -1040,12 +1032,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     }
                                     so.Cost = cost;
                                 }
-
-                                // In this branch, only non-service and non-BOM lines are added to
-                                // the grid, because the Add is inside the else.
-                                SalesEntities.Add(so);
-                                so.MarginPercentage = GetLineMarginPercentage((SalesEntities.Count - 1));
                             }
+
+                            // In this branch, every line is added to the grid once its cost is
+                            // set.
+                            SalesEntities.Add(so);
+                            so.MarginPercentage = GetLineMarginPercentage((SalesEntities.Count - 1));
                         }
                     }
                 }
