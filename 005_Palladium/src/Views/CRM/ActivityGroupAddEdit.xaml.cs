@@ -90,7 +90,7 @@ namespace Palladium.Views.CRM
                         newitemList = newitemList.Substring(0, newitemList.Length - 2);
                     }
                     _activityGroupViewModel.SelectedCRMItemTypeOptField.ItemList = newitemList.Trim();
-                    _activityGroupViewModel.SelectedCRMItemTypeOptField.ItemListForComboEntities = addItemListPickerViewModel.ItemListEntities;
+                    _activityGroupViewModel.SelectedCRMItemTypeOptField.ItemListForComboEntities = new System.Collections.ObjectModel.ObservableCollection<ItemListEntity>(addItemListPickerViewModel.ItemListEntities);
                     // A blank row is re-added, then focus moves past the last row onto the
                     // FieldType column so entry can continue.
                     _activityGroupViewModel.BlankRowForFieldTypeDetails(false);
