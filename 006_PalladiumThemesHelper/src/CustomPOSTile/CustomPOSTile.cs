@@ -69,7 +69,7 @@ namespace Palladium.Themes.Helper.CustomPOSTile
             set { SetValue(TitleWidthProperty, value); }
         }
         //Tile IsSelected
-        public static readonly DependencyProperty IsSelectedDataProperty = DependencyProperty.Register(nameof(IsSelected), typeof(bool), typeof(CustomPOSTile), new PropertyMetadata(null));
+        public static readonly DependencyProperty IsSelectedDataProperty = DependencyProperty.Register(nameof(IsSelected), typeof(bool), typeof(CustomPOSTile), new PropertyMetadata(false));
         /// <summary>
         /// Bindable selection flag for style triggers.
         /// </summary>
@@ -81,7 +81,7 @@ namespace Palladium.Themes.Helper.CustomPOSTile
         /// <summary>
         /// Icon geometry for the template's path. Null leaves the icon empty.
         /// </summary>
-        public static readonly DependencyProperty PathStyleForIconProperty = DependencyProperty.Register(nameof(PathStyleForIcon), typeof(StreamGeometry), typeof(CustomPOSTile), new PropertyMetadata(null));
+        public static readonly DependencyProperty PathStyleForIconProperty = DependencyProperty.Register(nameof(PathStyleForIcon), typeof(Geometry), typeof(CustomPOSTile), new PropertyMetadata(null));
         public Geometry PathStyleForIcon {
             get { return (Geometry)GetValue(PathStyleForIconProperty); }
             set { SetValue(PathStyleForIconProperty, value); }
