@@ -145,11 +145,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 customerDetailEntity.IsWithholdTax = IsChkWithhold;
 
-                // With no tax code selected, TaxCode is cleared and the withholding code is never
-                // written. The withholding code is read only when a tax code exists.
-                if (SelectedTaxCodesCombo == null)
+                // The withholding code is taken from the withholding combo, and is cleared when
+                // none is selected.
+                if (SelectedWTTaxCodesCombo == null)
                 {
-                    customerDetailEntity.TaxCode = null;
+                    customerDetailEntity.WithholdTaxCode = null;
                 }
                 else
                 {
@@ -423,9 +423,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     invoiceDocEntity.Term = SelectedTermsCombo != null ? SelectedTermsCombo.Term : string.Empty;
 
-                    // The invoice department uses the opposite flag test from the customer's
-                    // Department above: it is set only while departments are switched off.
-                    if (SelectedDepartmentsCombo != null && !SystemVariables.PL_DepartmentsEnabled)
+                    // The invoice department uses the same flag test as the customer's Department
+                    // above: it is set only while departments are switched on.
+                    if (SelectedDepartmentsCombo != null && SystemVariables.PL_DepartmentsEnabled)
                     {
                         invoiceDocEntity.Dept = SelectedDepartmentsCombo.Dept;
                     }
@@ -778,8 +778,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
 
-                // LoadingForm stays true for the rest of the save and is set back to false only
-                // after the save call returns.
+                // LoadingForm stays true for the rest of the save and is set back to false after
+                // the save call returns, or when the save fails.
                 LoadingForm = true;
 
                 // Rows added in this session are also sent as a separate list of invoice
@@ -848,7 +848,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     invoiceDocEntity.Term = SelectedTermsCombo != null ? SelectedTermsCombo.Term : string.Empty;
 
-                    if (SelectedDepartmentsCombo != null && !SystemVariables.PL_DepartmentsEnabled)
+                    if (SelectedDepartmentsCombo != null && SystemVariables.PL_DepartmentsEnabled)
                     {
                         invoiceDocEntity.Dept = SelectedDepartmentsCombo.Dept;
                     }
@@ -872,19 +872,19 @@ namespace Palladium.ViewModels.AccountsReceivable
                             true) == 0)
                     {
                         invoiceDocEntity.SubFormated =
-                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(exchangeRateAmount,
+                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(salesHistory.Amount,
                                 SelectedCurrencyCodeCombo != null
                                     ? SelectedCurrencyCodeCombo.CurrencyCode
                                     : string.Empty);
 
                         invoiceDocEntity.VATFormatted =
-                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(exchangeRateAmount,
+                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(salesHistory.Amount,
                                 SelectedCurrencyCodeCombo != null
                                     ? SelectedCurrencyCodeCombo.CurrencyCode
                                     : string.Empty);
 
                         invoiceDocEntity.TotFormatted =
-                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(exchangeRateAmount,
+                            CommonProperties.oCurrencyFormat.FormatNumberToCurrency(salesHistory.Amount,
                                 SelectedCurrencyCodeCombo != null
                                     ? SelectedCurrencyCodeCombo.CurrencyCode
                                     : string.Empty);
@@ -976,6 +976,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             catch (Exception ex)
             {
                 result = false;
+                LoadingForm = false;
                 ErrorDialog.ShowDialog(ex, false);
             }
             return result;
