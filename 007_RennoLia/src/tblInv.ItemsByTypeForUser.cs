@@ -314,9 +314,7 @@ namespace RennoLia
                     objCommand.Parameters.Add(new SqlParameter("@BomItem", bitIsBom));
                     objCommand.Parameters.Add(new SqlParameter("@SNLotTrack", bitIsSNLotTrack));
                     objCommand.Parameters.Add(new SqlParameter("@ColumnName", columnName));
-                    // This assignment comes after the 9000 set above, so the command ends up using
-                    // the connection's timeout value.
-                    objCommand.CommandTimeout = myConnection.ConnectionTimeout;
+                    objCommand.CommandTimeout = System.Math.Max(objCommand.CommandTimeout, myConnection.ConnectionTimeout);
                     //execute query
                     using (SqlDataReader objResult = objCommand.ExecuteReader())
                     {
@@ -374,9 +372,7 @@ namespace RennoLia
                     objCommand.Parameters.Add(new SqlParameter("@BomItem", bitIsBom));
                     objCommand.Parameters.Add(new SqlParameter("@SNLotTrack", bitIsSNLotTrack));
                     objCommand.Parameters.Add(new SqlParameter("@ColumnName", columnName));
-                    // This replaces the 9000 set above, so the connection's timeout value is what
-                    // applies.
-                    objCommand.CommandTimeout = myConnection.ConnectionTimeout;
+                    objCommand.CommandTimeout = System.Math.Max(objCommand.CommandTimeout, myConnection.ConnectionTimeout);
                     //execute query
                     using (SqlDataReader objResult = objCommand.ExecuteReader())
                     {
