@@ -426,9 +426,8 @@ namespace Palladium.ViewModels.PointOfSale
 
                     var payMethod = await _commonAccessDB.GetPaymentMethodList(SelectedPayment);
 
-                    // AccountNumber is reset to the placeholder before the access check, so
-                    // GLAccountAccess below always checks the placeholder account, not the
-                    // method's GL number.
+                    // AccountNumber shows the placeholder until the access check on the
+                    // method's GL number below passes.
                     AccountNumber = "0000-0000";
 
                     if (payMethod != null)
@@ -448,7 +447,7 @@ namespace Palladium.ViewModels.PointOfSale
 
                     AccountSecurity acntSec = new AccountSecurity();
                     LinkedAccount actLnk = new LinkedAccount(mSysVariables.dteSessionDate);
-                    if (await acntSec.GLAccountAccess(AccountNumber, CommonProperties.PL_oCurrentUser.UserName))
+                    if (await acntSec.GLAccountAccess(accountNumber, CommonProperties.PL_oCurrentUser.UserName))
                     {
                         AccountNumber = accountNumber;
                         AccountDescription = accountDesc;
