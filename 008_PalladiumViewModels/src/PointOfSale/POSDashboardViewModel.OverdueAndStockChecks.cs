@@ -110,9 +110,8 @@ namespace Palladium.ViewModels.PointOfSale
                                 {
                                     break;
                                 }
-                                // strUser is set before the password check, so after a failed
-                                // attempt it is no longer empty and the next confirmed dialog
-                                // breaks out here without checking the password.
+                                // strUser is set before the password check and cleared again
+                                // after a failed attempt.
                                 strUser = _authorizationViewModel.SelectedUser.UserName;
                                 if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                 {
@@ -120,6 +119,7 @@ namespace Palladium.ViewModels.PointOfSale
                                 }
                                 CustomMessageBoxPOS.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                 _authorizationViewModel.Password = null;
+                                strUser = string.Empty;
                             }
                             // One tracking record is queued per approval and written later with
                             // the document; DocType 1 with ChangeType 14 marks a sales invoice
@@ -225,6 +225,7 @@ namespace Palladium.ViewModels.PointOfSale
                                 }
                                 CustomMessageBoxPOS.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                 _authorizationViewModel.Password = null;
+                                strUser = string.Empty;
                             }
                             var authorizeTrack = new AuthorizeTrackingEntity
                             {
