@@ -241,12 +241,6 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     DeliveryCost = grid[i].EaIncTaxF, TaxCode = grid[i].TaxCode, BillingMethod = grid[i].BillingMethod
                                 });
                             }
-                            // Removes the last sales line on every delivery cost row. If a
-                            // delivery cost row comes before any product row, SalesEntities is
-                            // empty and RemoveAt(-1) throws, which is caught by the outer handler.
-                            // After this the positions in SalesEntities are offset from grid, yet
-                            // SalesEntities[i] below still uses the grid index.
-                            SalesEntities.RemoveAt(SalesEntities.Count - 1);
                         }
                         else
                         {
