@@ -256,6 +256,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                             }
                                                             System.Windows.Forms.MessageBox.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                                             _authorizationViewModel.Password = null;
+                                                            credifBlockUser = string.Empty;
                                                         }
                                                     }
 
@@ -347,6 +348,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                         }
                                                         System.Windows.Forms.MessageBox.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                                         _authorizationViewModel.Password = null;
+                                                        overdueAuthUserName = string.Empty;
                                                     }
                                                 }
 
