@@ -74,8 +74,8 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 case ARSalesType.SORule:
                 case ARSalesType.CRRule:
-                    // If the count lookup throws, the error is shown and countDocId stays 0.
-                    // Removal then goes ahead as if the document had no customer transactions.
+                    // If the count lookup throws, the error is shown and the document is not
+                    // removed.
                     int countDocId = 0;
                     try
                     {
@@ -84,6 +84,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     catch (Exception ex)
                     {
                         ErrorDialog.ShowDialog(ex);
+                        return;
                     }
                     // A sales order or credit request that already has customer transactions for
                     // this DocNumber is refused with a type-specific message.
