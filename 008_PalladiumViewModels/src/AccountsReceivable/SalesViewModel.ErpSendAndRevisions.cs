@@ -91,7 +91,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             try
                             {
                                 context.Login(erpUser, erpPassword);
-                                success = false;
+                                success = true;
                                 // The schema supplies the field descriptors that CreateValue binds
                                 // values to, so it must be fetched after Login and before any
                                 // command is built.
