@@ -456,7 +456,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     HelperClasses.AccountSecurity accountSecurity = new HelperClasses.AccountSecurity();
                     var linkedAccount = new HelperClasses.LinkedAccount(mSysVariables.dteSessionDate);
-                    var isGlSecured = await accountSecurity.GLAccountAccess(AccountNumber, CommonProperties.PL_oCurrentUser.UserName);
+                    var isGlSecured = await accountSecurity.GLAccountAccess(accountNumber, CommonProperties.PL_oCurrentUser.UserName);
 
                   
                     // The account and description are shown only if the current user has access to
