@@ -283,6 +283,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         public async void GetCODTerms(bool loadCombosButDontSet, bool isFromInterestBilling)
         {
+            try
+            {
             var terms = await _commonAccessDB.GetTerms();
             _CODTermNames = new List<string>(terms);
 
@@ -523,6 +525,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                 LoadTradeDiscountMatrixTypes();
 
             HighlightDays(RequiredDatePicker);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         private void FillGetOrderDocDAData(OrderDocDAEntity orderDocDAEntity)
