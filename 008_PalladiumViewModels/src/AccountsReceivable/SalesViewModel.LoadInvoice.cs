@@ -835,6 +835,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     if (docLine != null || docLine.Count > 0)
                     {
+                        var isDeliveryCostListCreated = false;
                         foreach (var item in docLine)
                         {
                             if (item.DiscountTax)
@@ -854,7 +855,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 };
                                 // Same foreign-price override as the quote path.
                                 dcObj.DeliveryCost = !isForeign ? item.PriceEaInc : item.EaIncTaxF;
-                                _deliveryCostViewModel.DeliveryCostList = new ObservableCollection<DeliveryCostsEntity>();
+                                // The list is replaced at the first delivery-cost row; later rows
+                                // are appended to it.
+                                if (!isDeliveryCostListCreated)
+                                {
+                                    _deliveryCostViewModel.DeliveryCostList = new ObservableCollection<DeliveryCostsEntity>();
+                                    isDeliveryCostListCreated = true;
+                                }
                                 _deliveryCostViewModel.DeliveryCostList.Add(dcObj);
                             }
                             else
@@ -1192,22 +1199,25 @@ namespace Palladium.ViewModels.AccountsReceivable
                     item.ImageCount = imageCountList.Count(p => p == item.Number);
                     IsViewImagesEnabled = item.ImageCount > 0;
 
-                    // Only the first stored dimension row for a line is used. A new DimensionGUID
-                    // links the line to its rebuilt profile.
-                    var docDim = dimensions.Where(x => x.DocLineNo == item.LineNumber).FirstOrDefault();
-                    if (docDim != null)
+                    // All stored dimension rows for a line are loaded into its profile. A new
+                    // DimensionGUID links the line to its rebuilt profile.
+                    var lineDims = dimensions.Where(x => x.DocLineNo == item.LineNumber).ToList();
+                    if (lineDims.Count > 0)
                     {
                         item.DimensionGUID = System.Guid.NewGuid();
                         var dimension = new LineDimensionProfileEntity();
                         dimension.DocGUID = item.DimensionGUID;
-                        var profileItem = new DimensionsEntity();
-                        profileItem.LineNo = docDim.DimLineNo;
-                        profileItem.ColNo = docDim.DimColNo;
-                        profileItem.Value = docDim.Value;
-                        profileItem.ColHeading = docDim.DimColHeading;
-                        profileItem.Visible = docDim.IsVisible;
-                        profileItem.AllowEditing = docDim.IsAllowEditing;
-                        dimension.ProfileItems.Add(profileItem);
+                        foreach (var docDim in lineDims)
+                        {
+                            var profileItem = new DimensionsEntity();
+                            profileItem.LineNo = docDim.DimLineNo;
+                            profileItem.ColNo = docDim.DimColNo;
+                            profileItem.Value = docDim.Value;
+                            profileItem.ColHeading = docDim.DimColHeading;
+                            profileItem.Visible = docDim.IsVisible;
+                            profileItem.AllowEditing = docDim.IsAllowEditing;
+                            dimension.ProfileItems.Add(profileItem);
+                        }
                         DimensionsList.Add(dimension);
                     }
                 }
