@@ -76,10 +76,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 PaymentList = new ObservableCollection<TenderTypesEntity>(tenderTypes);
 
-                // LastOrDefault returns null when no tender type has IsAccount set, and reading
-                // Name then throws. That sends control to the catch below and skips all the
-                // remaining setup.
-                OnAccount = PaymentList.Where(p => p.IsAccount == true).LastOrDefault().Name;
+                // LastOrDefault returns null when no tender type has IsAccount set; OnAccount is
+                // then null and the setup goes on.
+                OnAccount = PaymentList.Where(p => p.IsAccount == true).LastOrDefault()?.Name;
 
                 // Defaults to the first tender type. Every branch below replaces this value, so it
                 // holds only if one of them throws.
@@ -119,7 +118,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // Without InvRec the payment is fixed to the account tender and the payment
                     // controls are disabled and hidden. The switch further down shows the payment
                     // tool again for invoices.
-                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault().Name;
+                    SelectedPayment = PaymentList.Where(p => p.Name == OnAccount).FirstOrDefault()?.Name;
                     IsPaymentEnabled = false;
                     IsToolPaymentVisible = false;
                 }
