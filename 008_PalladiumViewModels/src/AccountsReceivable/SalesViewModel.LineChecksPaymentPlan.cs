@@ -459,7 +459,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 if(_transactionType == ARSalesType.Quote)
                                     _paymentPlanViewModel.isSalesQuote = true;
 
-                                _paymentPlanViewModel.LoadTheForm(new DataTable(), _paymentPlanDepositViewModel, Total, bForHome, CustomerCurrencyCode, dExchRate);
+                                _paymentPlanViewModel.LoadTheForm(dtItem, _paymentPlanDepositViewModel, Total, bForHome, CustomerCurrencyCode, dExchRate);
                                 _paymentPlanViewModel.SetTermParameters(_period, _dateStatCalc);
                                 _paymentPlanViewModel.SetCategoryParameters(_defDep, _defIns, _defFinCharge, _installSaleTaxCode);
                                 _paymentPlanViewModel.SetReportParameters(CustDesc, ShipDescription, DocNumber, DocumentDate, Reference, CustName, VATNoText, SelectedSalesPerson);
