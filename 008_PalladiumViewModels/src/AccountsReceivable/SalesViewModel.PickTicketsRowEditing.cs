@@ -200,9 +200,12 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         for (int i = 0; i < SalesEntities.Count; i++)
                         {
-                            // This runs once per picked row for every grid line, regardless of
-                            // whether that line's number or part matches the picked row, so each
-                            // line is prepared with this picked row's ticket and line number.
+                            // Each picked row is applied only to the grid line whose line number
+                            // and part match it.
+                            if (lineNo != Convert.ToString(SalesEntities[i].LineNumber) || partNumber != SalesEntities[i].Number)
+                            {
+                                continue;
+                            }
                             PrepareBinForAdjustStockPick(pickTicket, Convert.ToInt32(lineNo), i);
                             if (SalesEntities[i].IsInventorySerial)
                             {
@@ -233,11 +236,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                             obj.Location = SalesEntities[i].Location;
                                             if (pickTicktsDTSERow.SerialLotType == 1)
                                             {
-                                                // Type 1 rows are charged with the whole line
-                                                // quantity per serial, whereas other types use the
-                                                // quantity stored on the pick ticket row.
-                                                obj.Quantity = SalesEntities[i].Qty;
-                                                totalQty = totalQty + SalesEntities[i].Qty;
+                                                obj.Quantity = pickTicktsDTSERow.Quantity;
+                                                totalQty = totalQty + pickTicktsDTSERow.Quantity;
                                             }
                                             else
                                             {
