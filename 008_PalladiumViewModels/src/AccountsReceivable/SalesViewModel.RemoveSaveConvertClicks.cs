@@ -87,8 +87,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     case ARSalesType.SalesOrder:
                     case ARSalesType.SalesCreditRequest:
                     case ARSalesType.Layby:
-                        // Stays 0 if the lookup fails; the error is shown and the code below runs
-                        // with that 0.
+                        // If the lookup fails, the error is shown and the document is not
+                        // removed.
                         int countDocId = 0;
                         try
                         {
@@ -97,6 +97,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         catch (Exception ex)
                         {
                             ErrorDialog.ShowDialog(ex, false);
+                            return;
                         }
                         // A count above zero means customer transactions already refer to this
                         // document number. A credit request then gets a warning only, while an
