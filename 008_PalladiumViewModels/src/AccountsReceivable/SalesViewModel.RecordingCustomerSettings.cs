@@ -384,7 +384,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 
                 _newOrder.SelectedSalesPerson = this.SelectedSalesPerson;
                 _newOrder.CalcTotals(false);
-                FileRecordClick();
+                _newOrder.FileRecordClick();
             }
             catch (Exception ex)
             {
