@@ -92,7 +92,8 @@ namespace Palladium.ViewModels.Workshop
                                 exemptions = new clTaxExemptions();
 
                                 taxNames = new List<string>(await _commonAccessDB.GetTaxInvName(item.PartNumber));
-                                exemptions.Add(taxNames.ToString());
+                                foreach (string taxName in taxNames)
+                                    exemptions.Add(taxName);
 
                                 var taxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref exemptions);
                                 taxLine.InputTaxCode = item.TaxCode;
@@ -160,7 +161,8 @@ namespace Palladium.ViewModels.Workshop
                                     exemptions = new clTaxExemptions();
 
                                     taxNames = new List<string>(await _commonAccessDB.GetTaxInvName(partNumber));
-                                    exemptions.Add(taxNames.ToString());
+                                    foreach (string taxName in taxNames)
+                                        exemptions.Add(taxName);
 
                                     var taxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref exemptions);
                                     taxLine.InputTaxCode = taxCode;
@@ -316,7 +318,8 @@ namespace Palladium.ViewModels.Workshop
                             exemptions = new clTaxExemptions();
 
                             taxNames = new List<string>(await _commonAccessDB.GetTaxInvName(partNumber));
-                            exemptions.Add(taxNames.ToString());
+                            foreach (string taxName in taxNames)
+                                exemptions.Add(taxName);
 
                             var taxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref exemptions);
                             taxLine.InputTaxCode = taxCode;
