@@ -14,6 +14,13 @@ namespace Palladium.Report.CS.Reports
     /// </summary>
     public class arSalesPerRepCommission : GrapeCity.ActiveReports.SectionReport
     {
+        // Revenue-weighted margin and revenue of the rows shown so far, for the footer margins:
+        // per sales person (group footer) and for the whole report (page footer).
+        private decimal groupMarginRevenue;
+        private decimal groupRevenue;
+        private decimal allMarginRevenue;
+        private decimal allRevenue;
+
         public arSalesPerRepCommission()
         {
             //
@@ -27,6 +34,33 @@ namespace Palladium.Report.CS.Reports
             // Runs once per detail row, so each Commission cell links to that row's own InvDocID,
             // as its plain string form.
             this.txtCommission1.HyperLink = txtDocument1.Value.ToString();
+
+            if (txtMargin.Value != null && txtMargin.Value != DBNull.Value && txtRevenue1.Value != null && txtRevenue1.Value != DBNull.Value)
+            {
+                decimal revenue = Convert.ToDecimal(txtRevenue1.Value);
+                groupMarginRevenue += Convert.ToDecimal(txtMargin.Value) * revenue;
+                groupRevenue += revenue;
+                allMarginRevenue += Convert.ToDecimal(txtMargin.Value) * revenue;
+                allRevenue += revenue;
+            }
+        }
+
+        /// <summary>
+        /// Shows each sales person's margin as the revenue-weighted average of the row margins.
+        /// </summary>
+        private void groupFooter1_Format(object sender, EventArgs e)
+        {
+            txtMarginGrpTotal.Value = groupRevenue != 0 ? (object)(groupMarginRevenue / groupRevenue) : null;
+            groupMarginRevenue = 0;
+            groupRevenue = 0;
+        }
+
+        /// <summary>
+        /// Shows the margin of all rows so far, weighted the same way.
+        /// </summary>
+        private void pageFooter_Format(object sender, EventArgs e)
+        {
+            textBox4.Value = allRevenue != 0 ? (object)(allMarginRevenue / allRevenue) : null;
         }
 
         /// <summary>
@@ -583,6 +617,7 @@ namespace Palladium.Report.CS.Reports
             this.label11});
             this.pageFooter.Height = 0.2708333F;
             this.pageFooter.Name = "pageFooter";
+            this.pageFooter.Format += new System.EventHandler(this.pageFooter_Format);
             // 
             // txtTotalCommision
             // 
@@ -654,7 +689,7 @@ namespace Palladium.Report.CS.Reports
             this.textBox4.Style = "color: Black; font-size: 8pt; text-align: right; text-decoration: none; ddo-char" +
     "-set: 186";
             this.textBox4.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All;
-            this.textBox4.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.GrandTotal;
+            this.textBox4.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.None;
             this.textBox4.Text = "Margin Total";
             this.textBox4.Top = 0F;
             this.textBox4.Width = 0.4679999F;
@@ -868,6 +903,7 @@ namespace Palladium.Report.CS.Reports
             this.label10});
             this.groupFooter1.Height = 0.215F;
             this.groupFooter1.Name = "groupFooter1";
+            this.groupFooter1.Format += new System.EventHandler(this.groupFooter1_Format);
             // 
             // txtMarginGrpTotal
             // 
@@ -881,7 +917,7 @@ namespace Palladium.Report.CS.Reports
     "-set: 186; ddo-wrap-mode: nowrap";
             this.txtMarginGrpTotal.SummaryGroup = "groupHeader1";
             this.txtMarginGrpTotal.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group;
-            this.txtMarginGrpTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal;
+            this.txtMarginGrpTotal.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.None;
             this.txtMarginGrpTotal.Text = "txtMargin";
             this.txtMarginGrpTotal.Top = 0.046F;
             this.txtMarginGrpTotal.Width = 0.4679999F;
