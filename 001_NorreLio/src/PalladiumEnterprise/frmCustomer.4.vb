@@ -359,7 +359,7 @@ Partial Public Class frmCustomer
 
     Private Sub btnWebsite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWebsite.Click
         Try
-            If txtWebsite.Text.StartsWith("http://") = False Then Throw New InvalidUserOperationException("Website Address Not Valid. It Must Start With 'http://'")
+            If txtWebsite.Text.StartsWith("http://", StringComparison.OrdinalIgnoreCase) = False AndAlso txtWebsite.Text.StartsWith("https://", StringComparison.OrdinalIgnoreCase) = False Then Throw New InvalidUserOperationException("Website Address Not Valid. It Must Start With 'http://' or 'https://'")
             System.Diagnostics.Process.Start(txtWebsite.Text)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
