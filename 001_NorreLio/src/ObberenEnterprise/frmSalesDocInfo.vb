@@ -719,7 +719,7 @@ Public Class frmSalesDocInfo
                 End If
             Next
 
-            If strPDFFiles.Count > 0 Then
+            If strPDFFiles.Count > 1 Then
                 ' The recipient is the invoice email address read in GetCustomerDescription.
                 Dim ems As New clEmail()
                 ' receiverEmail, Subject
