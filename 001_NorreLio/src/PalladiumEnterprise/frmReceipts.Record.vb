@@ -153,10 +153,10 @@ Partial Public Class frmReceipts
 
     ''' <summary>
     ''' What a hire-purchase customer owes by the receipt date on the payment plan last loaded
-    ''' (paymentPlan): the instalments fallen due (the last one at its own amount once the plan has
-    ''' run out), less what was paid on the invoice besides the deposit, plus the interest charged
-    ''' on it (the point of sale's receipts work it out the same way). Nothing is due before the
-    ''' first instalment.
+    ''' (paymentPlan): the instalments fallen due (the whole contract, the last one at its own
+    ''' amount, once the plan has run out), less what was paid on the invoice besides the deposit,
+    ''' plus the interest charged on it (the point of sale's receipts work it out the same way).
+    ''' Nothing is due before the first instalment.
     ''' </summary>
     Private Function HPGetAmountDue() As Decimal
         If paymentPlan Is Nothing Then Return 0D
@@ -166,7 +166,7 @@ Partial Public Class frmReceipts
         If intPeriods <= paymentPlan.intInstalmentPeriod Then
             decTotalDue = intPeriods * paymentPlan.decInstalmentAmount
         Else
-            decTotalDue = (intPeriods - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
+            decTotalDue = (paymentPlan.intInstalmentPeriod - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
         End If
         Dim decPayments As Decimal = 0D
         Dim decArrears As Decimal = 0D
