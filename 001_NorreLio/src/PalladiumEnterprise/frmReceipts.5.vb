@@ -308,7 +308,7 @@ Partial Public Class frmReceipts
                     End If
                 Else
                     If decXSum < CDec(nudReceiptAmt.Value) Then
-                        flxReceipts(e.Row, 12) = decReceiptAmtWHT + (decOtherSum + nudDeposit.Value)
+                        flxReceipts(e.Row, 12) = decReceiptAmtWHT - (decOtherSum + nudDeposit.Value)
                     End If
                 End If
 
