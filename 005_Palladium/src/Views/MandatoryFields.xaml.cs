@@ -282,9 +282,9 @@ namespace Palladium.Views
                 }
                 else
                 {
-                    // Free text that matches no item follows the same first-character and cleared
+                    // Free text that matches no item follows the same typed-or-pasted and cleared
                     // rules as a text box, and clears the stored selection.
-                    if (optFieldsComboBox.Text.Length == 1)
+                    if (optFieldsComboBox.Text.Length > 0)
                     {
                         if (mandatoryFieldsDetail.ControlValue == null || mandatoryFieldsDetail.ControlValue == string.Empty)
                         {
