@@ -964,6 +964,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     System.Windows.Forms.ListViewItem lvi = LvwMailsData.Items.Add(m.SenderName);
                                     lvi.SubItems.Add(m.Subject);
                                     string attchmentSavePath = GetAttachmentSavePath(m.Attachments[1].FileName);
+                                    // The saved name is prefixed with the mail's place in the list,
+                                    // so mails whose attachments share a name keep separate files.
+                                    attchmentSavePath = Path.Combine(Path.GetDirectoryName(attchmentSavePath), LvwMailsData1.Count + "_" + Path.GetFileName(attchmentSavePath));
                                     if (File.Exists(attchmentSavePath))
                                     {
                                         File.Delete(attchmentSavePath);
