@@ -421,10 +421,6 @@ namespace Palladium.ViewModels.PointOfSale
 
                     receiptsCustomerEntity.LngID = _recCustEntity.LngID;
 
-                    // This overwrites the actual home amount set above with the transaction type,
-                    // so ActHomeAmt ends up holding the type code.
-                    receiptsCustomerEntity.ActHomeAmt = (int)_recCustEntity.TransactionType;
-
                         receiptsCustomerEntity.TransType = (int)_recCustEntity.TransactionType;
 
                     try
