@@ -874,13 +874,14 @@ namespace Palladium.ViewModels.PointOfSale
                 // instalments, so it is taken off here.
                 payments = payments - paymentPlanEntity.Deposit;
                 // Within the plan, the amount due is the periods reached times the instalment. For
-                // example, 5 periods at 100 gives 500. Past the end of the plan, the final period
-                // uses the last instalment instead. For example, 13 periods on a 12-period plan at
-                // 100 with a last instalment of 120 gives 12 * 100 + 120 = 1320.
+                // example, 5 periods at 100 gives 500. Past the end of the plan, it is the whole
+                // contract, whose final period uses the last instalment. For example, 13 or more
+                // periods on a 12-period plan at 100 with a last instalment of 120 gives
+                // 11 * 100 + 120 = 1220.
                 if (periodToProcess <= paymentPlanEntity.InstallmentPeriod)
                     totalDue = (periodToProcess * paymentPlanEntity.InstallmentAmount);
                 else
-                    totalDue = ((periodToProcess - 1) * paymentPlanEntity.InstallmentAmount) + paymentPlanEntity.LastInstallment;
+                    totalDue = ((paymentPlanEntity.InstallmentPeriod - 1) * paymentPlanEntity.InstallmentAmount) + paymentPlanEntity.LastInstallment;
                 // Amount due is the amount due so far, less payments, plus arrears. For example,
                 // 500 due with 300 paid and 20 in arrears gives 500 - 300 + 20 = 220.
                 amountDue = totalDue - payments + penaltyArrears;
