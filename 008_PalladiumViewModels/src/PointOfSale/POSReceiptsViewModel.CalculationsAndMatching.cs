@@ -1097,7 +1097,7 @@ namespace Palladium.ViewModels.PointOfSale
                         //Case Payment - Negative Amount
                         if (invoiceReceipts < CustReceiptAmt)
                         {
-                            CustomersListBinding[row].ReceiptAmount = ReceiptAmtWHT + (balance + DepositValue);
+                            CustomersListBinding[row].ReceiptAmount = ReceiptAmtWHT - (balance + DepositValue);
                         }
                     }
                 }
