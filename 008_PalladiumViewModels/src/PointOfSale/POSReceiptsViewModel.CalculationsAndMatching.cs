@@ -220,9 +220,10 @@ namespace Palladium.ViewModels.PointOfSale
         {
             int monthsApart = (Date2.Year - Date1.Year) * 12 + (Date2.Month - Date1.Month);
 
-            // This is the rounded-up variant: an unfinished month counts as a full one. For
-            // example, 15 Jan to 10 Mar gives 3. Dates in reverse order give 0.
-            if (Date2.Day < Date1.Day)
+            // This is the rounded-up variant: the month in progress counts once its day is
+            // reached. For example, 15 Jan to 15 Mar gives 3 and to 14 Mar gives 2. Dates in
+            // reverse order give 0.
+            if (Date2.Day >= Date1.Day)
             {
                 monthsApart++;
             }
