@@ -241,6 +241,8 @@ namespace Palladium.ViewModels.PointOfSale
                         {
                             taxLineEntity.TaxAmount = WithholdTaxAmt;
                         }
+
+                        taxLinePickerViewModel.TaxLineList.Add(taxLineEntity);
                     }
                 }
 
@@ -260,7 +262,7 @@ namespace Palladium.ViewModels.PointOfSale
                     {
                         if (taxLinePickerViewModel.TaxLineList != null && taxLinePickerViewModel.TaxLineList.Count > 0)
                         {
-                            oTL.get_DetailLine(i).EnterTaxAmount = taxLinePickerViewModel.TaxLineList[i + 1].TaxAmount;
+                            oTL.get_DetailLine(i).EnterTaxAmount = taxLinePickerViewModel.TaxLineList[i].TaxAmount;
                         }
                     }
                     // The withholding amount is only replaced when the tax lines are valid.
