@@ -347,8 +347,9 @@ namespace Palladium.ViewModels.PointOfSale
                         }
                         // The picker lets the user change tax amounts; when it returns, each
                         // edited amount is copied back to the detail line at the same position, so
-                        // the picker list has to keep the order and count of the tax line.
-                        EventOpenTaxLinePickerForm();
+                        // the picker list has to keep the order and count of the tax line. A
+                        // cancelled picker ends the record before any amounts are copied back.
+                        if (!EventOpenTaxLinePickerForm()) return;
                         if ((taxLine != null && taxLine.Count > 0))
                         {
                             for (int lineIndex = 0; lineIndex < taxLine.Count; lineIndex++)
