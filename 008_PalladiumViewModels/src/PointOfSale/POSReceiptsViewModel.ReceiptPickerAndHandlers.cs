@@ -279,10 +279,9 @@ namespace Palladium.ViewModels.PointOfSale
                     catch
                     {
                     }
-                // This rate is replaced on the next line by the withholding amount, so WithholdTax
-                // ends up holding an amount, not a percentage.
+                // WithholdTax holds the stored percentage, which the grossing-up and per-line
+                // formulas read.
                 WithholdTax = customerPayEntity.WHPerc;
-                if (!_isForeign) WithholdTax = customerPayEntity.WHAmt; else WithholdTax = customerPayEntity.WHAmtF;
 
                 CustNumber = _custName;
                 AccountDesc = await _salesDB.GetAccountDesc(mSysFunctions.GetAccountNumber(Account));
