@@ -335,7 +335,7 @@ namespace Palladium.Views.AccountsReceivable
             if (e.Column.FieldName == EnumHelper.GetDescriptionAttribute(ReceiptFieldName.Discount) ||
                 e.Column.FieldName == EnumHelper.GetDescriptionAttribute(ReceiptFieldName.Receipt))
             {
-                _receiptsViewModel.GridAfterEdit(e.Column.FieldName, e.RowHandle);
+                _receiptsViewModel.GridAfterEdit(e.Column.FieldName, ((System.Collections.IList)_receiptsViewModel.CustomersListBinding).IndexOf(e.Row));
             }
         }
         #endregion

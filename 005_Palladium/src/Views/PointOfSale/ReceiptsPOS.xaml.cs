@@ -271,9 +271,7 @@ namespace Palladium.Views.PointOfSale
         {
             if (_posReceiptsViewModel.CustomersListBinding != null && _posReceiptsViewModel.CustomersListBinding.Count > 0)
             {
-                // The row handle is used directly as a list index. This assumes the grid is
-                // neither sorted nor grouped.
-                int rowIndex = e.RowHandle;
+                int rowIndex = ((System.Collections.IList)_posReceiptsViewModel.CustomersListBinding).IndexOf(e.Row);
 
                 if (e.Column.FieldName == EnumHelper.GetDescriptionAttribute(ReceiptFieldName.DiscTaken, true))
                 {
@@ -311,7 +309,7 @@ namespace Palladium.Views.PointOfSale
             if (e.Column.FieldName == EnumHelper.GetDescriptionAttribute(ReceiptFieldName.DiscTaken, true) ||
                 e.Column.FieldName == EnumHelper.GetDescriptionAttribute(ReceiptFieldName.ReceiptAmount, true))
             {
-                _posReceiptsViewModel.GridAfterEdit(e.Column.FieldName, e.RowHandle);
+                _posReceiptsViewModel.GridAfterEdit(e.Column.FieldName, ((System.Collections.IList)_posReceiptsViewModel.CustomersListBinding).IndexOf(e.Row));
             }
         }
 
