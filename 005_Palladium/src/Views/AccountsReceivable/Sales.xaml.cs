@@ -847,7 +847,16 @@ namespace Palladium.Views.AccountsReceivable
         {
             if (_salesViewModel != null)
             {
-                
+                // CloseChildForm runs before the discard prompt, so an open recurring bulk window
+                // is closed even if the user then chooses to keep this window open. The handlers
+                // are detached only once the close goes ahead.
+                CloseChildForm();
+                if (!CloseForm())
+                {
+                    e.Cancel = true;
+                    base.OnClosing(e);
+                    return;
+                }
                 _salesViewModel.EventOpenCustomerPickerForm -= new SalesViewModel.DlgtOpenCustomerPickerForm(SalesViewModel_EventOpenCustomerPickerForm);
                 _salesViewModel.EventGridLastrowFocus -= _salesViewModel_EventGridLastrowFocus;
                 _salesViewModel.EventOpenSalesDocPickerForm -= new SalesViewModel.DlgtOpenSalesDocPickerForm(SalesViewModel_EventOpenSalesDocPickerForm);
@@ -910,11 +919,6 @@ namespace Palladium.Views.AccountsReceivable
                 _salesViewModel.EventUpdateProgressStatus -= new Palladium.ViewModels.AccountsReceivable.SalesViewModel.DlgtOpenProgressStatusUpdate(SalesViewModel_EventUpdateProgressStatus);
                 _salesViewModel.EvenOpenProgressStatus -= new Palladium.ViewModels.AccountsReceivable.SalesViewModel.DlgtOpenProgressStatus(SalesViewModel_EvenOpenProgressStatus);
                 _salesViewModel.EventOpenAddLPO -= new SalesViewModel.DlgtEventOpenAddLPO(SalesViewModel_EventOpenAddLPO);
-
-                CloseChildForm();
-                // CloseChildForm runs before the discard prompt, so an open recurring bulk window
-                // is closed even if the user then chooses to keep this window open.
-                e.Cancel = !(CloseForm());
 
                 // This runs only when a view model is attached. Without one, base.OnClosing is
                 // never called.
