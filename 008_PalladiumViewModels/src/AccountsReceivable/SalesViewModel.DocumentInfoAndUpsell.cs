@@ -397,7 +397,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         //Get last row
                         var lastSalesItem = SalesEntities.LastOrDefault();
                         lastSalesItem.Number = invUpsell.PartItemNumber;
-                        lastSalesItem.Location = await FetchInvLocation(invUpsell.PartNumber, false);
+                        lastSalesItem.Location = await FetchInvLocation(invUpsell.PartItemNumber, false);
                         lastSalesItem.Description = invUpsell.UpsellDescription;
                         lastSalesItem.Qty = invUpsell.QtyToUse;
                         lastSalesItem.TaxCode = _taxCode;
