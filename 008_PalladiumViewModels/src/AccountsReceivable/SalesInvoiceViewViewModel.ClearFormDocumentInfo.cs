@@ -834,7 +834,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         SalesEntity salesItem = this.SalesEntities.LastOrDefault();
                         salesItem.Number = invUpsell.PartItemNumber;
-                        salesItem.Location = await this.FetchInvLocation(invUpsell.PartNumber, false, string.Empty);
+                        salesItem.Location = await this.FetchInvLocation(invUpsell.PartItemNumber, false, string.Empty);
                         salesItem.Description = invUpsell.UpsellDescription;
                         salesItem.Qty = invUpsell.QtyToUse;
                         salesItem.TaxCode = this._taxCode;
