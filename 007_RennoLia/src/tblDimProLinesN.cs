@@ -9,7 +9,7 @@ namespace RennoLia
     /// Same line-settings record, but every setter raises PropertyChanged. The data-access methods
     /// are the same as in tblDimProLines and take and return tblDimProLines, not this type.
     /// </summary>
-    public class tblDimProLinesN
+    public class tblDimProLinesN : INotifyPropertyChanged
     {
         /// <summary>
         /// Backing fields for the notifying properties. Writing to them directly skips the change
