@@ -941,6 +941,7 @@ namespace Palladium.Report.CS.Reports.Workshop
       this.PageSettings.Margins.Left = 0.5F;
       this.PageSettings.Margins.Right = 0.5F;
       this.PageSettings.Margins.Top = 0.5F;
+      this.PageSettings.Orientation = GrapeCity.ActiveReports.Document.Section.PageOrientation.Landscape;
       this.PageSettings.PaperHeight = 11F;
       this.PageSettings.PaperWidth = 8.5F;
       this.Parameters.AddRange(new GrapeCity.ActiveReports.SectionReportModel.Parameter[] {
