@@ -123,5 +123,44 @@ namespace Palladium.Tests.Reports
 
             Assert.Equal("Anna;True;2026/01/01;2026/01/31;False", Box(report, "detail", "txtCommission1").HyperLink);
         }
+    
+
+        static void AddCommission(DataTable table, string person, decimal revenue, decimal margin, decimal commission)
+        {
+            DataRow row = table.Rows.Add();
+            row["SalesPersonName"] = person;
+            row["Revenue"] = revenue;
+            row["Margin"] = margin;
+            row["Commission"] = commission;
+        }
+
+        [Fact]
+        public void CommissionTotalsBreakPerSalesPerson()
+        {
+            var report = new arSalesPerRepCommission();
+            var totals = Watch(report, "groupFooter1", "txtCommissionGrpTotal", b => Convert.ToDecimal(b.Value).ToString("0.##"));
+            var table = report.dsSalesRepCommission1.Tables["dsSalesRepCommission"];
+            AddCommission(table, "Anna", 100m, 10m, 10m);
+            AddCommission(table, "Anna", 100m, 10m, 20m);
+            AddCommission(table, "Ben", 300m, 50m, 5m);
+
+            report.Run();
+
+            Assert.Equal(new[] { "30", "5" }, totals);
+        }
+
+        [Fact]
+        public void CommissionSummaryMarginIsWeightedByRevenue()
+        {
+            var report = new arSalesPerRepCommissionSummary();
+            var table = report.dsSalesRepCommissionSummary1.Tables["dsSalesRepCommissionSummary"];
+            AddCommission(table, "Anna", 100m, 10m, 10m);
+            AddCommission(table, "Ben", 300m, 50m, 5m);
+
+            report.Run();
+
+            // (10 × 100 + 50 × 300) / 400, not the sum of the two margins.
+            Assert.Equal(40m, Convert.ToDecimal(Box(report, "groupFooter1", "txtMarginGrpTotal").Value));
+        }
     }
 }
