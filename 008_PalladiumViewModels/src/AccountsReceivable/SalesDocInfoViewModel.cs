@@ -798,7 +798,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // A fresh list per invoice stops attachments from an earlier
                                 // invoice being added again.
                                 pODPathList = new List<string>();
-                                await CreatePODFilesTask(docNumber);
+                                await CreatePODFiles(docNumber);
                                 foreach (string attachmentFile in pODPathList)
                                 {
                                     reportList.Add(attachmentFile);
@@ -888,7 +888,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             if (IsAttachPods)
                             {
                                 pODPathList = new List<string>();
-                                await CreatePODFilesTask(docNumber);
+                                await CreatePODFiles(docNumber);
                                 foreach (string attachmentFile in pODPathList)
                                 {
                                     reportList.Add(attachmentFile);
@@ -925,12 +925,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// Writes each POD file stored for a document to disk and records the paths in pODPathList.
         /// </summary>
-        public async void CreatePODFiles(string documentNumber)
-        {
-            await CreatePODFilesTask(documentNumber);
-        }
-
-        private async System.Threading.Tasks.Task CreatePODFilesTask(string documentNumber)
+        public async System.Threading.Tasks.Task CreatePODFiles(string documentNumber)
         {
             try
             {

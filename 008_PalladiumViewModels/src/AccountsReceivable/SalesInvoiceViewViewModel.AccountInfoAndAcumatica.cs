@@ -150,7 +150,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
             await PopulateCustomerDeliveryMethods();
 
-            await LoadCustomerLocationsAsync();
+            await RetrieveCustomerLocation();
 
             SetVATNumber();
 
@@ -520,12 +520,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         #endregion
 
         #region Functions
-        public async void RetrieveCustomerLocation()
-        {
-            await LoadCustomerLocationsAsync();
-        }
-
-        private async Task LoadCustomerLocationsAsync()
+        public async Task RetrieveCustomerLocation()
         {
             DeliveryLocationList = new ObservableCollection<CustomerLocEntity>();
             // The default entry is always index 0 and is added before the await, so it exists as
