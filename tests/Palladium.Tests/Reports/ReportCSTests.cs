@@ -123,7 +123,6 @@ namespace Palladium.Tests.Reports
 
             Assert.Equal("Anna;True;2026/01/01;2026/01/31;False", Box(report, "detail", "txtCommission1").HyperLink);
         }
-    
 
         static void AddCommission(DataTable table, string person, decimal revenue, decimal margin, decimal commission)
         {
