@@ -74,12 +74,12 @@ Partial Class frmPurchases
 
                 ' Approvers whose notification option is "None" cannot be edited and get no
                 ' "Notify" cell.
-                If dtUsersData.Rows(counter)("Notification") = "None" Then
+                If dtUsersData.Rows(counter)("Notification").ToString() = "None" Then
                     flxApprovers.Rows(flxApprovers.Rows.Count - 1).AllowEditing = False
                 End If
 
                 'Icons on the approver grid
-                If dtUsersData.Rows(counter)("Notification") <> "None" Then
+                If dtUsersData.Rows(counter)("Notification").ToString() <> "None" Then
                     flxApprovers(flxApprovers.Rows.Count - 1, "strSendNotification") = "Notify"
                 Else
                     flxApprovers.Rows(flxApprovers.Rows.Count - 1).AllowEditing = False
@@ -384,7 +384,8 @@ Partial Class frmPurchases
                                     "INNER JOIN tblOrderDocP(NOLOCK) on tblPQApprovalsUserTracking.strOrdPDocID = tblOrderDocP.strOrdPDocID " &
                                             "WHERE tblPQApprovalsUserTracking.strOrdPDocID=@SqlDocNumber AND tblApprovalsDocLimit.intApproverGroupId=@SqlGroupId AND tblPQApprovalsUserTracking.intApprovalStatus=0 AND tblOrderDocP.bitCleared = 0 " &
                                             "AND tblOrderDocP.intDocType = 2) " &
-                                            "AND intApproverGroupId=@SqlGroupId AND intApproverType = 0", cn)
+                                            "AND intApproverGroupId=@SqlGroupId AND intApproverType = 0 " &
+                                            "AND EXISTS (SELECT 1 FROM tblPQApprovalsUserTracking AS t WITH (NOLOCK) WHERE t.strOrdPDocID=@SqlDocNumber AND t.intGroupId=@SqlGroupId AND t.strUserName=tblApprovalsDocLimit.strUserName AND t.intApprovalStatus=0)", cn)
 
         sqlApprover.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
         sqlApprover.Parameters.AddWithValue("@SqlGroupId", intGroupId)
