@@ -159,12 +159,13 @@ Partial Friend Class frmPurchases
     ''' Returns the exported PDF path, or an empty string after showing the error on any failure.
     ''' </summary>
     Private Function GeneratePDFForRequisition() As String
+        Dim RP As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             Dim Email As New clEmail
             Dim FormsSets As New clFormsSets()              'New Instance Of Form Printing
             Dim strReportName As String = FormsSets.RQ      'get path for requisition report.....
 
-            Dim RP As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+            RP = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
             RP.Load(strReportName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)          'Load Path
 
             Dim ds As dsPurchases = uFillData(mSysVariables.PL_LogoAPQuotes)
@@ -175,7 +176,8 @@ Partial Friend Class frmPurchases
             End If
 
             RP.SetDataSource(ds)                        'Fill Data Set to Report
-            ' This does not open cn, so the connection must already be open when this runs.
+            ' Opens cn here if it is not already open.
+            If cn.State <> ConnectionState.Open Then cn.Open()
             Dim da As New SqlCommand("SELECT * FROM tblCompany", cn)          'Company Set Up
             Using dr As SqlDataReader = da.ExecuteReader
                 If Not dr.HasRows Then Throw New Global.Palladium.Common.Helpers.NoDataFoundException("Company Info is Missing.")
@@ -258,6 +260,11 @@ Partial Friend Class frmPurchases
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
 
             Return ""
+        Finally
+            If RP IsNot Nothing Then
+                RP.Close()
+                RP.Dispose()
+            End If
         End Try
 
 
@@ -367,8 +374,8 @@ Partial Friend Class frmPurchases
     ''' entry.
     ''' </summary>
     Private Sub LoadDimensions(ByVal Row As Integer)
+        Dim oLoadDimensionsDialog As frmSalesDimensions = Nothing
         Try
-            Dim oLoadDimensionsDialog As frmSalesDimensions
             If (flxPurchases(Row, 55) = "") Then
                 Throw New Global.Palladium.Common.Helpers.InvalidUserOperationException("Dimension Profile Not Set Up For This Item.")
             End If
@@ -461,6 +468,7 @@ Partial Friend Class frmPurchases
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
             End Try
+            If oLoadDimensionsDialog IsNot Nothing Then oLoadDimensionsDialog.Dispose()
         End Try
     End Sub
 
