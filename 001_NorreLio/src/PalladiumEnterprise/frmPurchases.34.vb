@@ -260,7 +260,7 @@ Partial Friend Class frmPurchases
                                                                   x.strPartNumber = binExt.strPartNumber And
                                                                   x.strBinCode = binExt.strBinCode And x.strDocId = binExt.strDocId)
             If indexIssueQty > -1 Then
-                listInvBinExt(index).decAvail += listInvBinExtRowId(indexIssueQty).decIssueQty
+                listInvBinExt(index).decAvail -= listInvBinExtRowId(indexIssueQty).decIssueQty
                 listInvBinExtRowId(indexIssueQty).decIssueQty = decQty * -1
                 listInvBinExtRowId(indexIssueQty).decAvail = listInvBinExt(index).decAvail
             Else
