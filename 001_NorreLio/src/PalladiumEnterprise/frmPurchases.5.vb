@@ -370,6 +370,7 @@ Partial Friend Class frmPurchases
         frmAssetRepairToTrade.ucAssetRepairs.strDocID = txtDocNumber.Text
         frmAssetRepairToTrade.ucAssetRepairs.strVendorID = txtVendNumber.Text
 
+        Try
         If cn.State <> ConnectionState.Open Then cn.Open()
         Dim VendDescCom As New SqlCommand("SELECT strVendDesc FROM tblVendors WHERE strVendName = @SQVendorName", cn)
         VendDescCom.Parameters.AddWithValue("@SQVendorName", txtVendNumber.Text)
@@ -436,6 +437,13 @@ Partial Friend Class frmPurchases
         If frmAssetRepairToTrade.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             SaveAssetRepairs(frmAssetRepairToTrade, String.Empty, False, 0)
         End If
+        Finally
+            'clean up
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
+        End Try
 
     End Sub
 
