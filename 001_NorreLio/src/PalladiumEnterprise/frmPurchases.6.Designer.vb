@@ -51,6 +51,7 @@ Partial Class frmPurchases
             SetTabForCapexBudgeting()
             SetTabForApprover()
         Catch ex As Exception
+            Global.Palladium.Controls.InteropHelper.LogError(ex)
         End Try
     End Sub
 
@@ -78,7 +79,7 @@ Partial Class frmPurchases
             Next
         End If
 
-        If btnRecord.Enabled And (Not blnAdjustingInv Or Not blnAdjustingPO Or Not blnAdjustingRQ) Then
+        If btnRecord.Enabled And (Not blnAdjustingInv And Not blnAdjustingPO And Not blnAdjustingRQ) Then
             Dim objDAL As New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
             Dim objDocument As New Global.Palladium.DAL.Document()
             objDocument.strDocumentNumber = strTempGuid
