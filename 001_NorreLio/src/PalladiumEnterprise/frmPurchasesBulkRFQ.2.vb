@@ -37,7 +37,7 @@ Partial Public Class frmPurchasesBulkRFQ
                 For x = 1 To flxRequiredItems.Rows.Count - 1
                     ' An empty or unset cell has length 0 here, so a row with nothing in column 1
                     ' does not trigger the prompt.
-                    If Len(CStr(flxRequiredItems(x, 1))) > 0 Or Len(CStr(flxVendors(x, 1))) > 0 Then
+                    If Len(CStr(flxRequiredItems(x, 1))) > 0 Or (x < flxVendors.Rows.Count AndAlso Len(CStr(flxVendors(x, 1))) > 0) Then
                         ' The second button (No) is the default, so pressing Enter keeps the form
                         ' open instead of discarding the lines.
                         If MessageBox.Show("Are you sure you want to discard this transaction?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
