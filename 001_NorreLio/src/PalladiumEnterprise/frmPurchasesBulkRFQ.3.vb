@@ -376,13 +376,14 @@ Partial Public Class frmPurchasesBulkRFQ
             If blnPosted = False Then Exit Sub
         End If
 
+        Dim objReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 
             'DECLARE CR ReportDocument
             Dim objFormsSets As New clFormsSets()
             Dim strReportPath As String = objFormsSets.RFQ
-            Dim objReport As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+            objReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
             objReport.Load(strReportPath, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
@@ -503,6 +504,10 @@ Partial Public Class frmPurchasesBulkRFQ
             Exit Sub
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
+            Try
+                If objReport IsNot Nothing Then objReport.Close()
+            Catch
+            End Try
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
