@@ -42,14 +42,14 @@ Partial Public Class frmPurchasesBulkRFQ
 
         End If
 
+        Dim rptDoc As ReportDocument = Nothing
+
         Try
 
             If cn.State <> ConnectionState.Open Then cn.Open()
 
             Dim clF As New clFormsSets
             Dim strReport As String = clF.RFQ
-
-            Dim rptDoc As ReportDocument
 
             Dim dsPurchRFQ As dsPurchBulkRFQ
 
@@ -182,6 +182,7 @@ Partial Public Class frmPurchasesBulkRFQ
             Try
                 ' The connection is closed on every path, including errors and blank reports.
                 If cn.State <> ConnectionState.Closed Then cn.Close()
+                If rptDoc IsNot Nothing Then rptDoc.Close()
             Catch
             End Try
         End Try
@@ -219,6 +220,8 @@ Partial Public Class frmPurchasesBulkRFQ
         End If
 
 
+        Dim rptDoc As ReportDocument = Nothing
+
         Try
 
             ' Cancelling the setup dialog sends nothing. The document has still been recorded by
@@ -240,8 +243,6 @@ Partial Public Class frmPurchasesBulkRFQ
 
                         Dim clF As New clFormsSets
                         Dim strReport As String = clF.RFQ
-
-                        Dim rptDoc As ReportDocument
 
                         Dim dsPurchRFQ As dsPurchBulkRFQ
 
@@ -381,6 +382,7 @@ Partial Public Class frmPurchasesBulkRFQ
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
+                If rptDoc IsNot Nothing Then rptDoc.Close()
             Catch
             End Try
         End Try
