@@ -200,7 +200,7 @@ Partial Public Class frmPurchasesBulkRFQ
 
                 myForm.ShowList = True
 
-                If myForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If myForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then myForm.Dispose() : Exit Sub
 
                 PopulateResultsToGrid(e.Row, e.Col, myForm)
 
@@ -213,9 +213,11 @@ Partial Public Class frmPurchasesBulkRFQ
                 ' Column 6 holds the extended description as HTML.
                 objForm.txtExtendedDesc.HtmlText = CStr(flxRequiredItems.Item(e.Row, 6))
 
-                If objForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If objForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then objForm.Dispose() : Exit Sub
 
                 flxRequiredItems.Item(e.Row, 6) = objForm.txtExtendedDesc.HtmlText
+
+                objForm.Dispose()
 
             ElseIf e.Col = 3 Then
 
@@ -225,7 +227,8 @@ Partial Public Class frmPurchasesBulkRFQ
 
                     LoadDimensions(e.Row)
 
-                Catch
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me, False)
                 Finally
                     Try
                         If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -417,13 +420,13 @@ Partial Public Class frmPurchasesBulkRFQ
 
                 Dim intCount As Integer
 
-                ' The text as entered is compared, ignoring case, with column 1 of every other
+                ' The stored part number is compared, ignoring case, with column 1 of every other
                 ' row. A match empties the new row.
                 For intCount = 1 To flxRequiredItems.Rows.Count - 1
 
                     If intCount <> Row Then
 
-                        If StrComp(CStr(flxRequiredItems.Item(intCount, 1)), strPartNumber, CompareMethod.Text) = 0 Then
+                        If StrComp(CStr(flxRequiredItems.Item(intCount, 1)), CStr(flxRequiredItems.Item(Row, 1)), CompareMethod.Text) = 0 Then
 
                             MessageBox.Show("Added Item (" & strPartNumber & ") already exists - on row: " & CStr(intCount), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
