@@ -50,7 +50,7 @@ Partial Public Class frmPurchasesBulkRFQ
 
 			If e.Col = 1 Then
 
-				Dim oVendorPicker As New frmVendorPickerNew(True, "", "", Date.MinValue, False, "", Nothing)
+				Using oVendorPicker As New frmVendorPickerNew(True, "", "", Date.MinValue, False, "", Nothing)
 
 				' If the picker is cancelled the row is left as it was. The Finally block still
 				' runs.
@@ -67,6 +67,7 @@ Partial Public Class frmPurchasesBulkRFQ
 				FlxAfterEdit_Vendors(e.Col, e.Row)
 
 				oVendorPicker.Dispose()
+				End Using
 
 			End If
 
