@@ -21,7 +21,7 @@ Partial Public Class frmPurchasesBulkRFQ
             For i = 1 To flxRequiredItems.Rows.Count - 1
                 ' The user is asked only once, at the first row with an item or vendor. Answering
                 ' No returns False and leaves the form untouched.
-                If Len(CStr(flxRequiredItems(i, 1))) > 0 Or Len(CStr(flxVendors(i, 1))) > 0 Then
+                If Len(CStr(flxRequiredItems(i, 1))) > 0 OrElse (i < flxVendors.Rows.Count AndAlso Len(CStr(flxVendors(i, 1))) > 0) Then
                     If MessageBox.Show("Are you sure you want to discard this transaction?", _
                                                                    Application.ProductName, MessageBoxButtons.YesNo, _
                                                                    MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
@@ -268,6 +268,7 @@ Partial Public Class frmPurchasesBulkRFQ
     Friend Sub LoadDocument(ByVal DocNumber As String)
 
         Dim blnCleared As Boolean = False
+        Dim strPrevTempGuid As String = strTempGuid
 
         Try
             'Open connection
@@ -481,6 +482,7 @@ Partial Public Class frmPurchasesBulkRFQ
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             ' ForceClear skips the discard prompt. The form returns to a new request with a fresh
             ' number.
+            strTempGuid = strPrevTempGuid
             ClearForm(True)
 
         Finally
