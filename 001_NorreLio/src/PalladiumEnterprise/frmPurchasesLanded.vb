@@ -85,6 +85,7 @@ Public Class frmPurchasesLanded
 				Dim DBValue As Decimal = cmdGetAccounts.ExecuteScalar
 				lblAccountBalance.Text = mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(DBValue, mSystemVariables.PL_HomeCurrencyCode)
 			Catch
+				lblAccountBalance.Text = ""
 			Finally
 				Try
 					If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
@@ -149,6 +150,7 @@ Public Class frmPurchasesLanded
 
 		Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
+			frmPrevAddCost.Dispose()
 			Exit Sub
 		Finally
 			Try
@@ -158,6 +160,7 @@ Public Class frmPurchasesLanded
 		End Try
 
 		frmPrevAddCost.ShowDialog(Me)
+		frmPrevAddCost.Dispose()
 
 		' Passing True discards any pending edit, so the history cell keeps its value.
 		flxAdjustment.FinishEditing(True)
@@ -179,7 +182,7 @@ Public Class frmPurchasesLanded
 				flxAdjustment(e.Row, 7) = 0D
 				Exit Sub
 			End If
-			If CDec(flxAdjustment(e.Row, 7)) > 0 Then
+			If CDec(flxAdjustment(e.Row, 7)) >= 0 Then
 				Dim RowAdd As Decimal = 0
 				For i As Integer = 1 To flxAdjustment.Rows.Count - 1 Step 1
 					RowAdd = RowAdd + CDec(flxAdjustment(i, 7))
