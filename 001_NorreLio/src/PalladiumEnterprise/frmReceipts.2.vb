@@ -311,7 +311,7 @@ Partial Public Class frmReceipts
         End Try
 
         'Set the combo boxes
-        cboPaidBy.SelectedIndex = 0
+        If cboPaidBy.Items.Count > 0 Then cboPaidBy.SelectedIndex = 0
 
         'resize columns
         GridColumnResize()
