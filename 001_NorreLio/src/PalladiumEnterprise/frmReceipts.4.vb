@@ -141,10 +141,15 @@ Partial Public Class frmReceipts
         For r As Integer = 1 To Me.flxReceipts.Rows.Count - 1
             ' Overdue-interest lines are skipped, and their Disc Available is left as it is.
             If Not Me.flxReceipts.Rows(r).Item(1).ToString.IndexOf("OVERDUE INTEREST (") >= 0 Then
+                ' Each row reads its own plan. A row with none keeps the plan last found, which the
+                ' amount due (HPGetAmountDue) then uses, and its discount is left unchanged.
+                Dim oPlanFound As clPaymentPlan = paymentPlan
+                paymentPlan = New clPaymentPlan
                 Call RetreivePaymentPlan(Me.flxReceipts.Rows(r).Item(2))
-                ' A zero period is treated as no instalment plan, so the row's discount is left
-                ' unchanged.
-                If paymentPlan.intInstalmentPeriod = 0 Then Continue For
+                If paymentPlan.intInstalmentPeriod = 0 Then
+                    paymentPlan = oPlanFound
+                    Continue For
+                End If
                 elapsedMonths = 0
                 ' elapsedMonths holds the instalments still to run: the plan period less the whole
                 ' months from the first instalment date to the document date. Example: period 12,
@@ -267,7 +272,7 @@ Partial Public Class frmReceipts
 
     Private Sub btnNew_Click(sender As Object, e As EventArgs) Handles btnNew.Click, mnuFileNew.Click
         ' The clear is not forced, so any entered allocations trigger the discard prompt first.
-        Call ClearForm(False)
+        If Not ClearForm(False) Then Exit Sub
         General.SetExistingFiles(strTempGuid,
                                  mSysVariables.PL_CurrentConnectionString,
                                  Me.btnFiles,
@@ -282,12 +287,6 @@ Partial Public Class frmReceipts
     End Sub
 
     Private Function ClearForm(ByVal ForceClear As Boolean) As Boolean
-
-        'clear all user input
-        nudWithholdTaxAmt.Value = 0
-        ' These resets happen before the discard prompt, so they still apply when ClearForm
-        ' returns False.
-        blnWTChanged = False
 
         'Exit allowed if nothing typed or Cancel said
         If Not blnPosted And Not ForceClear Then
@@ -304,6 +303,12 @@ Partial Public Class frmReceipts
         End If
 
         blnRecordInProgress = False
+
+        'clear all user input
+        nudWithholdTaxAmt.Value = 0
+        ' These resets happen after the discard prompt, so they do not apply when ClearForm
+        ' returns False.
+        blnWTChanged = False
 
         Me.nudBankAmount.Enabled = False        'for refreshing gridview
         Me.nudBankAmount.Enabled = True
