@@ -327,8 +327,10 @@ Partial Public Class frmReceipts
 
                     If Not IsDBNull(row.Item("imgLogo")) Then
                         Dim imgConvert As Object
-                        imgConvert = New Bitmap(New System.IO.MemoryStream(CType(row.Item("imgLogo"), Byte())))
-                        row.Item("imgLogo") = ImageHelper.ConvertImage(CType(imgConvert, Bitmap), 120, 120, 100, "")
+                        Using msLogo As New System.IO.MemoryStream(CType(row.Item("imgLogo"), Byte())), bmpLogo As New Bitmap(msLogo)
+                            imgConvert = bmpLogo
+                            row.Item("imgLogo") = ImageHelper.ConvertImage(CType(imgConvert, Bitmap), 120, 120, 100, "")
+                        End Using
                     End If
                 Next
             Catch
