@@ -385,6 +385,12 @@ ChecksOK:
             Finally
 
                 Try
+                    If ReportCheckFormat IsNot Nothing Then ReportCheckFormat.Close()
+                Catch
+
+                End Try
+
+                Try
                     ' The connection is closed only once, after the last pass or an error.
                     If cn.State <> ConnectionState.Closed Then cn.Close()
                 Catch
