@@ -3,11 +3,13 @@ Imports System.Data.SqlClient
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptAssetListingSetup
+    Private mDefaultsApplied As Boolean
     Private Sub frmRptAssetListingSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Defaults apply only when no sort is chosen yet, so a reused form keeps its earlier
+        ' Defaults apply only on the first load, so a reused form keeps its earlier
         ' choices. Checking optAll also disables the list and loads it.
-        If Not optSortNumber.Checked Then
+        If Not mDefaultsApplied Then
+            mDefaultsApplied = True
             optSortNumber.Checked = True
             optAll.Checked = True
         End If
