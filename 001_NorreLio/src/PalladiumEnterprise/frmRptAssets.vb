@@ -216,7 +216,14 @@ Public Class frmRptAssets
                             Next
                             strSQL = Mid(strSQL, 1, Len(strSQL) - 4)
                             strSQL &= ")"
+                            If Not .chkInactive.Checked Then
+                                strSQL &= " AND tblAssets.bitInactive = 0 "
+                            End If
+                        ElseIf Not .chkInactive.Checked Then
+                            strSQL &= " WHERE tblAssets.bitInactive = 0 "
                         End If
+                    ElseIf Not .chkInactive.Checked Then
+                        strSQL &= " WHERE tblAssets.bitInactive = 0 "
                     End If
 
                     If .optSortNumber.Checked Then
