@@ -139,9 +139,9 @@ Public Class frmRptBalSheet
                 sCmdGetCurrentEarnSum.CommandTimeout = mSystemVariables.PL_ReportTimeout
                 Dim sCmdGetIncomeSum As New SqlClient.SqlCommand("SELECT ISNULL(SUM(tblJournalEnt.decAmount),0) FROM tblJournalEnt INNER JOIN tblJournal ON tblJournalEnt.lngJourID = tblJournal.lngJourID WHERE (tblJournal.dteJournalDate <= @SQAsAtDate) AND SUBSTRING(tblJournalEnt.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEnt.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetIncomeSum.CommandTimeout = mSystemVariables.PL_ReportTimeout
-                Dim sCmdGetSumCurrentOpenBal As New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
+                Dim sCmdGetSumCurrentOpenBal As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetSumCurrentOpenBal.CommandTimeout = mSystemVariables.PL_ReportTimeout
-                Dim sCmdGetSumIncomeOpenBal As New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
+                Dim sCmdGetSumIncomeOpenBal As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetSumIncomeOpenBal.CommandTimeout = mSystemVariables.PL_ReportTimeout
 
                 ' ExecuteScalar returns only the first row, so a single account is expected to
@@ -180,9 +180,9 @@ Public Class frmRptBalSheet
                 sCmdGetCurrentEarnSum.CommandTimeout = mSystemVariables.PL_ReportTimeout
                 Dim sCmdGetIncomeSum As New SqlClient.SqlCommand("SELECT ISNULL(SUM(tblJournalEntLY.decAmount),0) FROM tblJournalEntLY INNER JOIN tblJournalLY ON tblJournalEntLY.lngJourID = tblJournalLY.lngJourID WHERE (tblJournalLY.dteJournalDate <= @SQAsAtDate) AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetIncomeSum.CommandTimeout = mSystemVariables.PL_ReportTimeout
-                Dim sCmdGetSumCurrentOpenBal As New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
+                Dim sCmdGetSumCurrentOpenBal As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetSumCurrentOpenBal.CommandTimeout = mSystemVariables.PL_ReportTimeout
-                Dim sCmdGetSumIncomeOpenBal As New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
+                Dim sCmdGetSumIncomeOpenBal As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetSumIncomeOpenBal.CommandTimeout = mSystemVariables.PL_ReportTimeout
 
                 sRe = CStr(CInt(sCmdGetCurrentEarnAcc.ExecuteScalar))
@@ -219,9 +219,9 @@ Public Class frmRptBalSheet
                 sCmdGetCurrentEarnSum.CommandTimeout = mSystemVariables.PL_ReportTimeout
                 Dim sCmdGetIncomeSum As New SqlClient.SqlCommand("SELECT ISNULL(SUM(tblJournalEntHist.decAmount),0) FROM tblJournalEntHist INNER JOIN tblJournalHist ON tblJournalEntHist.lngJourID = tblJournalHist.lngJourID AND tblJournalEntHist.uidYearID = tblJournalHist.uidYearID WHERE (tblJournalHist.dteJournalDate <= @SQAsAtDate) AND (tblJournalEntHist.uidYearID = @SQuidYearID) AND SUBSTRING(tblJournalEntHist.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEntHist.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetIncomeSum.CommandTimeout = mSystemVariables.PL_ReportTimeout
-                Dim sCmdGetSumCurrentOpenBal As New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
+                Dim sCmdGetSumCurrentOpenBal As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetSumCurrentOpenBal.CommandTimeout = mSystemVariables.PL_ReportTimeout
-                Dim sCmdGetSumIncomeOpenBal As New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
+                Dim sCmdGetSumIncomeOpenBal As New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", mSystemVariables.cn)
                 sCmdGetSumIncomeOpenBal.CommandTimeout = mSystemVariables.PL_ReportTimeout
 
                 sCmdGetCurrentEarnAcc.Parameters.AddWithValue("@SQuidYearID", OptionsForm.uidYearID)
@@ -278,10 +278,10 @@ Public Class frmRptBalSheet
                     ' query returns no rows, the retained earnings row keeps its converted opening
                     ' balance.
                     For Each row As DataRow In ds.tblBalSheet.Rows
-                        If CStr(row(0)) = sGL Then
-                            row(4) = CDec(row(4)) + sAmount
-                        ElseIf CStr(row(0)) = sRe Then
+                        If CStr(row(0)) = sRe Then
                             row(4) = sNormalBalance
+                        ElseIf CStr(row(0)) = sGL Then
+                            row(4) = CDec(row(4)) + sAmount
                         End If
                     Next row
                 End While
