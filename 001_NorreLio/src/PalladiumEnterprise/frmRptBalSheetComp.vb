@@ -476,13 +476,16 @@ Public Class frmRptBalSheetComp
                     For Each drAccount As DataRow In DsData.tblBalSheet.Rows
                         If CStr(drAccount.Item(0)) = strGLNumber Then
                             drAccount.Item(4) = CDec(drAccount.Item(4)) + decAmount
-                        ElseIf CStr(drAccount.Item(0)) = strCEarningsGLNumber1 Then
-                            drAccount.Item(4) = decCEarningsAmt1
                         End If
                     Next
                 Loop
                 dtrTransactions.Close()
             End Using
+            For Each drAccount As DataRow In DsData.tblBalSheet.Rows
+                If CStr(drAccount.Item(0)) = strCEarningsGLNumber1 Then
+                    drAccount.Item(4) = decCEarningsAmt1
+                End If
+            Next
 
             'Get Period 2 Transaction Postings
             cmdMain.Parameters.Clear()
@@ -505,13 +508,16 @@ Public Class frmRptBalSheetComp
                     For Each drAccount As DataRow In DsData.tblBalSheet.Rows
                         If CStr(drAccount.Item(0)) = strGLNumber2 Then
                             drAccount.Item(5) = CDec(drAccount.Item(5)) + decAmount2
-                        ElseIf CStr(drAccount.Item(0)) = strCEarningsGLNumber2 Then
-                            drAccount.Item(5) = decCEarningsAmt2
                         End If
                     Next
                 Loop
                 dtrTransactions2.Close()
             End Using
+            For Each drAccount As DataRow In DsData.tblBalSheet.Rows
+                If CStr(drAccount.Item(0)) = strCEarningsGLNumber2 Then
+                    drAccount.Item(5) = decCEarningsAmt2
+                End If
+            Next
 
             'Remove Zero Variance Transactions
             Dim TotalRows As Integer = DsData.tblBalSheet.Rows.Count
@@ -672,6 +678,15 @@ Public Class frmRptBalSheetComp
         Dim strGLNumberFrom As String = strSplitHyperLink(0)
         Dim strGLNumberTo As String = strSplitHyperLink(1)
         Dim strPeriod As String = strSplitHyperLink(2)
+        If strPeriod <> "Per1" Then
+            If OptionsForm.optCurrentYear2.Checked = True Then
+                strAccountType = "Current"
+            ElseIf OptionsForm.optPreviousYear2.Checked = True Then
+                strAccountType = "Previous"
+            ElseIf OptionsForm.optHistoryYear2.Checked = True Then
+                strAccountType = "History"
+            End If
+        End If
 
 
         Dim Form As frmRptGLTransactions
