@@ -210,13 +210,13 @@ Public Class frmRptBalSheetDept
                 cmdGetRetainedEarnings.CommandTimeout = PL_ReportTimeout
 
                 Dim cmdGetCurrentEarningsOB As SqlClient.SqlCommand
-                cmdGetCurrentEarningsOB = New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts " &
+                cmdGetCurrentEarningsOB = New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts " &
                                                                    "WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " &
                                                                    "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdGetCurrentEarningsOB.CommandTimeout = PL_ReportTimeout
 
                 Dim cmdGetRetainedEarningsOB As SqlClient.SqlCommand
-                cmdGetRetainedEarningsOB = New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts " &
+                cmdGetRetainedEarningsOB = New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts " &
                                                                     "WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " &
                                                                     "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdGetRetainedEarningsOB.CommandTimeout = PL_ReportTimeout
@@ -278,13 +278,13 @@ Public Class frmRptBalSheetDept
                 cmdGetRetainedEarnings.CommandTimeout = PL_ReportTimeout
 
                 Dim cmdGetCurrentEarningsOB As SqlClient.SqlCommand
-                cmdGetCurrentEarningsOB = New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY " & _
+                cmdGetCurrentEarningsOB = New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY " & _
                                                                    "WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " & _
                                                                    "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdGetCurrentEarningsOB.CommandTimeout = PL_ReportTimeout
 
                 Dim cmdGetRetainedEarningsOB As SqlClient.SqlCommand
-                cmdGetRetainedEarningsOB = New SqlClient.SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY " & _
+                cmdGetRetainedEarningsOB = New SqlClient.SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY " & _
                                                                     "WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " & _
                                                                     "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdGetRetainedEarningsOB.CommandTimeout = PL_ReportTimeout
@@ -352,7 +352,7 @@ Public Class frmRptBalSheetDept
 
                 Dim cmdGetCurrentEarningsOB As SqlClient.SqlCommand
                 cmdGetCurrentEarningsOB = New SqlClient.SqlCommand( _
-                    "SELECT SUM(decOpenBalance) FROM tblAccountsHist " & _
+                    "SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist " & _
                     "WHERE uidYearID = @SQuidYearID AND " & _
                          "SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " & _
                          "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
@@ -360,7 +360,7 @@ Public Class frmRptBalSheetDept
 
                 Dim cmdGetRetainedEarningsOB As SqlClient.SqlCommand
                 cmdGetRetainedEarningsOB = New SqlClient.SqlCommand( _
-                    "SELECT SUM(decOpenBalance) FROM tblAccountsHist " & _
+                    "SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist " & _
                     "WHERE uidYearID = @SQuidYearID AND " & _
                          "SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " & _
                          "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
