@@ -140,12 +140,12 @@ Public Class frmRptBudgetBalanceSheet
                                          & "AND SUBSTRING(tblJournalEnt.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
                                         & "AND SUBSTRING(tblJournalEnt.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                     cmd3.CommandTimeout = PL_ReportTimeout
-                    Dim cmdOB1 As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
+                    Dim cmdOB1 As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
                                       & "AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
 
                     cmdOB1.CommandTimeout = PL_ReportTimeout
 
-                    Dim cmdOB2 As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
+                    Dim cmdOB2 As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
                                   & "AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                     cmdOB2.CommandTimeout = PL_ReportTimeout
                     ' The current earnings GL number is kept as text because it is compared with
@@ -196,10 +196,10 @@ Public Class frmRptBudgetBalanceSheet
                                          & "AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
                                         & "AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                     cmd3.CommandTimeout = PL_ReportTimeout
-                    Dim cmdOB1 As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
+                    Dim cmdOB1 As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
                                                & "AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                     cmdOB1.CommandTimeout = PL_ReportTimeout
-                    Dim cmdOB2 As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
+                    Dim cmdOB2 As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom " _
                                                & "AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                     cmdOB2.CommandTimeout = PL_ReportTimeout
 
@@ -257,10 +257,9 @@ Public Class frmRptBudgetBalanceSheet
                         str1 = CStr(dr(0))
                         dec1 = CDec(dr(1))
                         ' Each journal total is added to the account row with the same GL number,
-                        ' compared as strings. Any other row holding the current earnings GL
-                        ' number is overwritten with decCurrentEarningsValue, not added to. If the
-                        ' period has no journal rows, this loop never runs and that account keeps
-                        ' its opening balance.
+                        ' compared as strings. The row holding the current earnings GL number is
+                        ' set to decCurrentEarningsValue after this loop, whether or not the
+                        ' period has journal rows.
                         For Each row As DataRow In dsBudgetBalSheet.tblBudgetBalSheet.Rows
                             If CStr(row.Item(0)) = str1 Then
                                 row.Item(4) = CDec(row.Item(4)) + dec1
@@ -271,6 +270,9 @@ Public Class frmRptBudgetBalanceSheet
                     Loop
                     dr.Close()
                 End Using
+                For Each row As DataRow In dsBudgetBalSheet.tblBudgetBalSheet.Rows
+                    If CStr(row.Item(0)) = strCurrentEarningsGLNo Then row.Item(4) = decCurrentEarningsValue
+                Next
 
                 ' This loop walks backwards so RemoveAt does not shift rows not yet visited.
                 ' Accounts whose opening balance plus period movement is zero are dropped before
