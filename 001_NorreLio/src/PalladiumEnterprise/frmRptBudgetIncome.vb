@@ -402,7 +402,7 @@ Public Class frmRptBudgetIncome
                                     Remove = True
                                 End If
                             Case Else
-                                If CInt(.Item(7)) = 4 Then
+                                If CInt(.Item(2)) = 4 Then
                                     'If showing Other Income as Gross Profit (optOperating).
                                     If OptionsForm.chkShowOIAsGP.Checked = True Then
                                         If blS_A = False Then
@@ -412,7 +412,7 @@ Public Class frmRptBudgetIncome
                                             Remove = True
                                         End If
                                     Else
-                                        If CInt(.Item(6)) = 30 Then
+                                        If CInt(.Item(7)) = 30 Then
                                             If blS_A = False Then
                                                 blS_A = True
                                                 Remove = False
