@@ -87,6 +87,8 @@ Public Class frmRptBudgetIncomeF
 
         End If
 
+        Dim aPrevReport As arBudgetIncomeF = aReport
+
         Try
 
             ' The shared connection is opened here and closed in Finally, including after the Exit
@@ -1228,6 +1230,8 @@ Public Class frmRptBudgetIncomeF
             ' After any failure the options dialog reopens. Cancelling it closes the form only
             ' when nothing is displayed or no options were ever accepted; otherwise the earlier
             ' report stays in the viewer.
+            aReport = aPrevReport
+
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
 
             btnRedo.PerformClick()
