@@ -261,7 +261,7 @@ Public Class frmRptCancelledSalesDocuments
                                        "(tblOrderDocDT.decLineTotExc + tblOrderDocDT.decLineTaxAmt) ELSE ((tblOrderDocDT.decLineTotExc + tblOrderDocDT.decLineTaxAmt) / tblOrderDocDT.decQty) " & _
                                        "* tblOrderDocDT.decQtyRemaining END AS Col7, tblOrderDocDT.strPartNumber, tblOrderDocDT.decQty, tblOrderDocDT.decQtyRemaining, " & _
                                        "ISNULL(tblOrderDoc.strSOReasonCode, N'')  AS 'strSOReasonCode', " & _
-                                       "tblOrderDoc.strCustName, tblCustomers.strCustDesc " & _
+                                       "tblOrderDoc.strCustName, ISNULL(tblCustomers.strCustDesc, '') AS strCustDesc " & _
                                        "FROM tblOrderDoc INNER JOIN tblOrderDocDT ON tblOrderDoc.strOrdDocID = tblOrderDocDT.strOrdDocID LEFT OUTER JOIN tblCustomers ON tblOrderDoc.strCustName = tblCustomers.strCustName " & _
                                        "WHERE (tblOrderDoc.intDocType = 1 OR tblOrderDoc.intDocType = 2) AND (tblOrderDoc.bitCleared = 1) " & _
                                        "AND (tblOrderDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd) UNION ALL " & _
@@ -378,9 +378,9 @@ Public Class frmRptCancelledSalesDocuments
         Dim fileName As String = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
         ' Excel uses the export copy matching the mode of the last run. It needs a completed
         ' RefreshForm, because that is what creates aReportExport or aReportDTExport.
-        If OptionsForm.optSummary.Checked Then
+        If aReportExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(fileName, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
-        Else
+        ElseIf aReportDTExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(fileName, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         End If
     End Sub
@@ -395,9 +395,9 @@ Public Class frmRptCancelledSalesDocuments
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim fileName As String = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optSummary.Checked Then
+        If aReportExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(fileName, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
-        Else
+        ElseIf aReportDTExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(fileName, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         End If
     End Sub
@@ -467,6 +467,8 @@ Public Class frmRptCancelledSalesDocuments
         ' Page counting starts again for each run, so the first-page rule in RemovePageHeader
         ' applies to every new export copy.
         reportPageCount = 0
+        aReportExport = Nothing
+        aReportDTExport = Nothing
         If OptionsForm.optSummary.Checked Then
             aReportExport = New arCancelledSalesDocumentsSum
             aReportExport.DsClosedSOSum1.Merge(dataSet)
