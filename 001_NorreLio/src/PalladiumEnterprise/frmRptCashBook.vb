@@ -198,7 +198,7 @@ Public Class frmRptCashBook
             Dim myItem As ListViewItem
             For Each myItem In Optionsform.lvwAccounts.SelectedItems
                 i += 1
-                Dim BalanceForward As Decimal
+                Dim BalanceForward As Decimal = 0D
                 Dim sAcct As String = myItem.Text
                 Dim cmBalanceTotal As New SqlCommand
                 cmBalanceTotal.CommandTimeout = mSystemVariables.PL_ReportTimeout
@@ -344,7 +344,7 @@ Public Class frmRptCashBook
                             & "CASE WHEN tblJournalEntHist.decAmountF = 0 THEN tblJournalEntHist.decAmount ELSE tblJournalEntHist.decAmountF END AS decAmount, " _
                             & "CASE WHEN tblTax.decVATF = 0 THEN tblTax.decVAT ELSE tblTax.decVATF END AS decVAT, tblJournalHist.intEntryType " _
                             & "FROM tblJournalHist " _
-                            & "INNER JOIN tblJournalEntHist ON tblJournalHist.lngJourID = tblJournalEntHist.lngJourID " _
+                            & "INNER JOIN tblJournalEntHist ON tblJournalHist.lngJourID = tblJournalEntHist.lngJourID AND tblJournalHist.uidYearID = tblJournalEntHist.uidYearID AND tblJournalEntHist.uidYearID = @SQuidYearID " _
                             & "LEFT JOIN tblTax ON tblTax.lngJournalID = tblJournalHist.lngJourID AND tblJournalHist.strSource = tblTax.strDocNumber AND tblTax.decTotal = (CASE WHEN tblJournalEntHist.decAmount < 0 THEN tblJournalEntHist.decAmount * -1 ELSE tblJournalEntHist.decAmount END) " _
                             & "WHERE tblJournalEntHist.intGLNumber = @SQAcct AND (tblJournalHist.dteJournalDate BETWEEN @SQStart AND @SQEnd) AND tblJournalHist.intEntryType <> 8 " _
                             & "UNION ALL " _
@@ -398,7 +398,7 @@ Public Class frmRptCashBook
                     sSQLHist = "SELECT tblJournalHist.dteJournalDate, tblJournalHist.strComment, tblJournalHist.strSource, tblJournalHist.lngJourID, " _
                             & "tblJournalEntHist.decDebits, tblJournalEntHist.decCredits, tblJournalEntHist.decAmount, tblTax.decVAT, tblJournalHist.intEntryType " _
                             & "FROM tblJournalHist " _
-                            & "INNER JOIN tblJournalEntHist ON tblJournalHist.lngJourID = tblJournalEntHist.lngJourID " _
+                            & "INNER JOIN tblJournalEntHist ON tblJournalHist.lngJourID = tblJournalEntHist.lngJourID AND tblJournalHist.uidYearID = tblJournalEntHist.uidYearID AND tblJournalEntHist.uidYearID = @SQuidYearID " _
                             & "LEFT JOIN tblTax ON tblTax.lngJournalID = tblJournalHist.lngJourID AND tblJournalHist.strSource = tblTax.strDocNumber AND tblTax.decTotal = (CASE WHEN tblJournalEntHist.decAmount < 0 THEN tblJournalEntHist.decAmount * -1 ELSE tblJournalEntHist.decAmount END) " _
                             & "WHERE tblJournalEntHist.intGLNumber = @SQAcct AND (tblJournalHist.dteJournalDate BETWEEN @SQStart AND @SQEnd) AND tblJournalHist.intEntryType <> 8 " _
                             & "UNION ALL " _
