@@ -412,6 +412,7 @@ Public Class frmRptCashBookSetup
                 Catch ex As Exception
                 End Try
             End Try
+            If optHistoryYear.Checked Then RefreshForm()
         End If
     End Sub
 
