@@ -423,6 +423,7 @@ Public Class frmRptCenterIncomeSetup
             ' Returns to the top level, since the other year's table can hold a different
             ' hierarchy.
             txtLoc.Clear()
+            cmdOpen.Enabled = True
 
             RefreshForm()
 
@@ -447,6 +448,7 @@ Public Class frmRptCenterIncomeSetup
             dtpStart.Value = Settings.mSysVariables.dteLYStarted
             dtpFinish.Value = dteMaxJourDateLY
             txtLoc.Clear()
+            cmdOpen.Enabled = True
 
             RefreshForm()
 
