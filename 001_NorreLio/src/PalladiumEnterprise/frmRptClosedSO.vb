@@ -20,6 +20,7 @@ Public Class frmRptClosedSO
 
     Private aReportExport As arClosedSOSum
     Private aReportDTExport As arClosedSO
+    Private exportIsSummary As Boolean
 
     Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -247,7 +248,7 @@ Public Class frmRptClosedSO
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         ' Excel uses the export copy, which has no wrapping and no repeated page header; PDF and
         ' Word use the viewer's document.
-        If OptionsForm.optSummary.Checked = True Then
+        If exportIsSummary = True Then
             arSectionExportToExcel(String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text), aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             arSectionExportToExcel(String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text), aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -263,7 +264,7 @@ Public Class frmRptClosedSO
     End Sub
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
-        If OptionsForm.optSummary.Checked = True Then
+        If exportIsSummary = True Then
             arSectionExportToExcel(String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text), aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             arSectionExportToExcel(String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text), aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -305,6 +306,7 @@ Public Class frmRptClosedSO
 
         ' PageStart fires while Run renders, so the page counter must be zeroed before each run.
         reportPageCount = 0
+        exportIsSummary = OptionsForm.optSummary.Checked
 
         If OptionsForm.optSummary.Checked Then
             aReportExport = New arClosedSOSum
