@@ -181,7 +181,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
 
                     ' ONLY ORDERS THAT HAVE BEEN RECEIPTED (OR PART RECEIPTED) -------------------------------------------------------------------------------------------
-                    SQLTransSelected &= " UNION"
+                    SQLTransSelected &= " UNION ALL"
 
                     ' The second part takes orders that still have no invoice and keeps only their
                     ' payment lines (lngCustPayID set), so money received against an open order
@@ -253,7 +253,7 @@ Partial Public Class frmRptCustAgedCS
                 Else
                     ' In detail mode the same two parts are built without SUM, so each detail line
                     ' becomes one row of Z and the outer SUM does the totalling.
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     ' The column list must match the first part: name, then amount.
                     SQLTransSelected &= "SELECT " &
@@ -395,7 +395,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
 
                     ' ONLY ORDERS THAT HAVE BEEN RECEIPTED (OR PART RECEIPTED) -------------------------------------------------------------------------------------------
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     ' This is the second part, for uninvoiced orders with payment lines. It has
                     ' the same two columns as the first part.
@@ -458,7 +458,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
                 Else
                     ' In detail mode each line becomes one row of Z.
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     SQLTransSelected &= "SELECT " &
                                             "MASTERTABLE.strCustName, " &
@@ -602,7 +602,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
 
                     ' ONLY ORDERS THAT HAVE BEEN RECEIPTED (OR PART RECEIPTED) -------------------------------------------------------------------------------------------
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     ' The second part joins tblOrderDoc instead of tblInvoiceDoc, because these
                     ' orders have no invoice yet.
@@ -669,7 +669,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
                 Else
                     ' In detail mode each line becomes one row of Z.
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     SQLTransSelected &= "SELECT " & _
                                             "MASTERTABLE.strCustName, " & _
@@ -794,7 +794,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
 
                     ' ONLY ORDERS THAT HAVE BEEN RECEIPTED (OR PART RECEIPTED) -------------------------------------------------------------------------------------------
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     ' This is the second part, for uninvoiced orders with payment lines. It has
                     ' the same two columns.
@@ -841,7 +841,7 @@ Partial Public Class frmRptCustAgedCS
                     SQLTransSelected &= " GROUP BY MASTERTABLE.strCustName "
                 Else
                     ' In detail mode each line becomes one row of Z.
-                    SQLTransSelected &= " UNION "
+                    SQLTransSelected &= " UNION ALL "
 
                     SQLTransSelected &= "SELECT " & _
                                             "MASTERTABLE.strCustName, " & _
