@@ -811,6 +811,13 @@ Partial Public Class frmRptCustAgedCS
                         strOpSearch = Mid(strOpSearch, 1, Len(strOpSearch) - 4)
                         strOpSearch &= ") AND"
                     End With
+                ElseIf MainForm.blnBPToolsMode = False Then
+                    strOpSearch &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec " &
+                                        "ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR " &
+                                        "(ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
+                    oRptCommand.Parameters.AddWithValue("@SQUserName", PL_oCurrentUser.UserName)
                 End If
 
                 ' Same transaction rules as the other filters.
@@ -847,6 +854,12 @@ Partial Public Class frmRptCustAgedCS
                             strOpSearch = Mid(strOpSearch, 1, Len(strOpSearch) - 4)
                             strOpSearch &= ") AND"
                         End With
+                    ElseIf MainForm.blnBPToolsMode = False Then
+                        strOpSearch &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec " &
+                                        "ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR " &
+                                        "(ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
                     End If
 
                     strOpSearch &= " (tblCustTransDT.bitReversed = 0) AND " &
@@ -881,6 +894,12 @@ Partial Public Class frmRptCustAgedCS
                             strOpSearch = Mid(strOpSearch, 1, Len(strOpSearch) - 4)
                             strOpSearch &= ") AND"
                         End With
+                    ElseIf MainForm.blnBPToolsMode = False Then
+                        strOpSearch &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec " &
+                                        "ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR " &
+                                        "(ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
                     End If
 
                     strOpSearch &= " intDocType = 1 AND bitCleared = 0 AND " &
@@ -908,6 +927,12 @@ Partial Public Class frmRptCustAgedCS
                             strOpSearch = Mid(strOpSearch, 1, Len(strOpSearch) - 4)
                             strOpSearch &= ") AND"
                         End With
+                    ElseIf MainForm.blnBPToolsMode = False Then
+                        strOpSearch &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec " &
+                                        "ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR " &
+                                        "(ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
                     End If
 
                     strOpSearch &= " (tblCustTransDT.bitReversed = 0) AND " &
@@ -937,6 +962,12 @@ Partial Public Class frmRptCustAgedCS
                             strOpSearch = Mid(strOpSearch, 1, Len(strOpSearch) - 4)
                             strOpSearch &= ") AND"
                         End With
+                    ElseIf MainForm.blnBPToolsMode = False Then
+                        strOpSearch &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec " &
+                                        "ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR " &
+                                        "(ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec " &
+                                        "WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
                     End If
 
                     strOpSearch &= " intDocType = 1 AND bitCleared = 0 AND " &
