@@ -446,7 +446,7 @@ Public Class frmRptCustAgedCSSetup
     ''' </summary>
     Private Sub nudPeriod1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod1.ValueChanged
         If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then
-            nudPeriod2.Value = CInt(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(CInt(nudPeriod1.Value) + intPeriodDiff, CInt(nudPeriod2.Maximum))
         End If
         dtpPeriod1.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod1.Value) * -1), dtpAsAt.Value)
     End Sub
@@ -455,19 +455,19 @@ Public Class frmRptCustAgedCSSetup
         ' Keeps period 1 <= period 2 <= period 3. Only one period is adjusted per event, and that
         ' assignment re-enters a handler to check the next pair.
         If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then
-            nudPeriod2.Value = CInt(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(CInt(nudPeriod1.Value) + intPeriodDiff, CInt(nudPeriod2.Maximum))
         ElseIf CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then
-            nudPeriod3.Value = CInt(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(CInt(nudPeriod2.Value) + intPeriodDiff, CInt(nudPeriod3.Maximum))
         End If
         dtpPeriod2.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod2.Value) * -1), dtpAsAt.Value)
     End Sub
 
     ''' <summary>
-    ''' Lowering period 3 below period 2 snaps it to period 2 plus 30.
+    ''' Lowering period 3 below period 2 snaps it to period 2 plus 30, capped at the up-down maximum.
     ''' </summary>
     Private Sub nudPeriod3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod3.ValueChanged
         If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then
-            nudPeriod3.Value = CInt(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(CInt(nudPeriod2.Value) + intPeriodDiff, CInt(nudPeriod3.Maximum))
         End If
         dtpPeriod3.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod3.Value) * -1), dtpAsAt.Value)
     End Sub
@@ -506,7 +506,7 @@ Public Class frmRptCustAgedCSSetup
     ''' </summary>
     Private Sub Panel1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseMove
         Dim oControl As Control
-        oControl = Me.GetChildAtPoint(e.Location)
+        oControl = Panel1.GetChildAtPoint(e.Location)
         If Not oControl Is Nothing Then
             If chkOpenSalesOrder.Enabled = False AndAlso blnIsToolTipShown = False Then
                 If Not blnIsToolTipShown Then
