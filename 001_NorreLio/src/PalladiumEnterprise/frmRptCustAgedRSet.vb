@@ -6,6 +6,7 @@ Public Class frmRptCustAgedRSet
     Private blnAllowReceiptOnSalesOrder As Boolean = False
 
     Private blnIsToolTipShown As Boolean = False
+    Private blnPeriodsLoaded As Boolean = False
     Private blnFormLoading As Boolean = False
     Private Sub frmRptCustAgedSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim blnDisplayAgo As Boolean
@@ -177,7 +178,7 @@ Public Class frmRptCustAgedRSet
                 lvwNames.Columns(0).Width = 150
                 If optSearch.Checked Then
                     If Len(txtSearch.Text) > 2 Then
-                        cmd.CommandText = "SELECT strCustCategory, strDesc FROM tblCustomerCat WHERE strCustCategory LIKE @SQSearchBy OR strDesc LIKE @SQSearchBy"
+                        cmd.CommandText = "SELECT strCustCategory, strDesc FROM tblCustomerCat WHERE (strCustCategory LIKE @SQSearchBy OR strDesc LIKE @SQSearchBy)"
                         cmd.Parameters.AddWithValue("@SQSearchBy", "%" & txtSearch.Text & "%")
                     Else
                         Exit Sub
@@ -256,8 +257,8 @@ Public Class frmRptCustAgedRSet
                     reader.Close()
                 End Using
             End If
-            ' These defaults are used when tblCoOpts has no row. The periods are read again on
-            ' every list refresh, so periods the user typed are replaced whenever the filter,
+            ' These defaults are used when tblCoOpts has no row. The stored periods are applied
+            ' on the first list refresh only, so periods the user typed are kept when the filter,
             ' search text or sort changes.
             intCurrent = "30"
             intPeriod1 = "60"
@@ -277,9 +278,12 @@ Public Class frmRptCustAgedRSet
             ' Set in this order so the ascending rules in the nudPeriod handlers apply to each
             ' value as it arrives. Stored values that are not ascending are pushed up by
             ' intPeriodDiff.
-            nudPeriod1.Value = intCurrent
-            nudPeriod2.Value = intPeriod1
-            nudPeriod3.Value = intPeriod2
+            If Not blnPeriodsLoaded Then
+                nudPeriod1.Value = intCurrent
+                nudPeriod2.Value = intPeriod1
+                nudPeriod3.Value = intPeriod2
+                blnPeriodsLoaded = True
+            End If
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
@@ -538,7 +542,7 @@ Public Class frmRptCustAgedRSet
     ''' it. The tooltip is shown once and hidden when the mouse is over no control.
     ''' </summary>
     Private Sub Panel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseMove
-        Dim ctlHover As Control = Me.GetChildAtPoint(e.Location)
+        Dim ctlHover As Control = Panel1.GetChildAtPoint(e.Location)
         If ctlHover IsNot Nothing Then
             If chkOpenSalesOrder.Enabled = False AndAlso blnIsToolTipShown = False Then
                 'Mouse is on a control, chkOpenSalesOrder is disabled, a tool tip hasn't been shown yet
