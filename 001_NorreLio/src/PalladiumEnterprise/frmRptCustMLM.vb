@@ -328,7 +328,7 @@ Public Class frmRptCustMLM
 
                     ' A customer with no statement email address gets a printed copy instead.
                     If Len(strEMail) = 0 Then
-                        cReport.PrintToPrinter(1, True, 0, 0)
+                        If Not (OptionsForm.optCustDelMethod.Checked AndAlso CInt(Data.tblCustomers.Rows(0).Item("intDelMethod")) = 2) Then cReport.PrintToPrinter(1, True, 0, 0)
                         cReport.Close()
                         cReport.Dispose()
                         GoTo NEXT_CUSTOMER
