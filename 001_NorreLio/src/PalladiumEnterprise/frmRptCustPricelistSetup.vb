@@ -325,7 +325,7 @@ Public Class frmRptCustPricelistSetup
             Dim cm As New SqlClient.SqlCommand("SELECT strPriceList FROM tblCustomers WHERE strCustName = @SQCustName", cn) With {.CommandTimeout = PL_ReportTimeout}
             cm.Parameters.AddWithValue("@SQCustName", lvwNames.SelectedItems(0).Text)
 
-            Dim pricelist As String = CStr(cm.ExecuteScalar())
+            Dim pricelist As String = Convert.ToString(cm.ExecuteScalar())
 
             cboPricelist.SelectedIndex = cboPricelist.FindStringExact(pricelist)
         End If
