@@ -548,9 +548,9 @@ Public Class frmRptCustProfitability
 
         Dim subj As String = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        ' The Excel target is chosen by the checkbox, which matches the report built by the last
-        ' RefreshForm because OptionsForm changes only on OK followed by a rebuild.
-        If OptionsForm.chkSalesPerson.Checked = False Then
+        ' The Excel target is whichever export report the last successful RefreshForm built, as
+        ' LoadReportToExport keeps only one of the two.
+        If aReportGExport Is Nothing Then
             clExportReports.arSectionExportToExcel(subj, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(subj, aReportGExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -579,7 +579,7 @@ Public Class frmRptCustProfitability
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmExport_Excel.Click
 
         Dim subj As String = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.chkSalesPerson.Checked = False Then
+        If aReportGExport Is Nothing Then
             clExportReports.arSectionExportToExcel(subj, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(subj, aReportGExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -605,6 +605,7 @@ Public Class frmRptCustProfitability
 
         If OptionsForm.chkSalesPerson.Checked = False Then
             aReportExport = New arCustProfitability()
+            aReportGExport = Nothing
 
             aReportExport.DsCustProfitability1.Merge(dataSet)
             aReportExport.CoName.Value = mSysVariables.PL_CurrentCompanyName
@@ -651,6 +652,7 @@ Public Class frmRptCustProfitability
             aReportExport.Run()
         Else
             aReportGExport = New arCustProfitabilityG()
+            aReportExport = Nothing
 
             aReportGExport.DsCustProfitabilityG1.Merge(dataSet)
             aReportGExport.CoName.Value = mSysVariables.PL_CurrentCompanyName
