@@ -116,6 +116,7 @@ Public Class frmRptCustSales
             ' The same dialog instance is kept and reused, so the next Redo opens with the
             ' previous selections.
             OptionsForm = frmRedo
+            blnDrillDown = False
             RefreshForm()
         End If
     End Sub
@@ -453,18 +454,18 @@ Public Class frmRptCustSales
                 'Check if all Items was selected
                 If blnAllItems = True Then 'Selected All Items
                     SalesSQL &= " AND (tblInvoiceDocDT.strPartNumber IN " & _
-                        "(SELECT * FROM fnSplitStringAsTable(@SQPartNumber, ',')) OR " & _
+                        "(SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQPartNumber, ',')) OR " & _
                         "(tblInvoiceDocDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE intType = 5)))"
                 Else
                     SalesSQL &= " AND (tblInvoiceDocDT.strPartNumber IN " & _
-                        "(SELECT * FROM fnSplitStringAsTable(@SQPartNumber, ',')))"
+                        "(SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQPartNumber, ',')))"
                 End If
                 'Create a list
                 Dim lstItems As New List(Of String)
-                ' The item texts come from the parent unencoded, and this query splits them on
-                ' commas without the "@;@" Replace.
+                ' The item texts come from the parent unencoded, so commas are encoded as "@;@"
+                ' here and restored by the SQL Replace.
                 For Each lstItem As String In strItems
-                    lstItems.Add(lstItem)
+                    lstItems.Add(lstItem.Replace(",", "@;@"))
                 Next
                 'Add the list to the query param
                 ds.Parameters.AddWithValue("@SQPartNumber", String.Join(",", lstItems.ToArray))
