@@ -266,6 +266,8 @@ Public Class frmRptCustStatSales
                             Dim rImage As New MemoryStream(CType(_dr.Item("imgLogo"), Byte()))
                             bmp = New Bitmap(rImage)
                             _dr.Item("imgLogo") = ImageHelper.ConvertImage(bmp, 120, 120, 100, "")
+                            CType(bmp, Bitmap).Dispose()
+                            rImage.Dispose()
                         End If
                     Next
                 Catch
@@ -556,8 +558,11 @@ Public Class frmRptCustStatSales
 20204:
                     ' A customer with an empty statement address is printed instead of emailed, so
                     ' email delivery never drops a statement.
-                    Dim toEmailAddress As String = dsUseDateReports.tblCustomers.Rows(0).Item("strEmailStat")
-                    If Len(toEmailAddress) = 0 Then
+                    Dim toEmailAddress As String = dsUseDateReports.tblCustomers.Rows(0).Item("strEmailStat").ToString
+                    If Len(toEmailAddress) = 0 AndAlso OptionsForm.optCustDelMethod.Checked AndAlso _
+                        CInt(dsUseDateReports.tblCustomers.Rows(0).Item("intDelMethod")) = clEnumerators.PL_DeliveryMet.PrintAndEmail Then
+                        ' Already printed by the print-and-email delivery above.
+                    ElseIf Len(toEmailAddress) = 0 Then
                         If Len(Setting.PrinterST) > 0 Then
                             Try
                                 aReport.Document.Printer.PrinterName = Setting.PrinterST
@@ -624,10 +629,11 @@ Public Class frmRptCustStatSales
             Catch
             End Try
             frmProgress.Close()
-            'CLOSE THE FORM IF PRINTING OR GENERATING PDF FILES OR EMAILING WAS SELECTED
+            'CLOSE THE FORM IF PRINTING OR GENERATING PDF FILES OR EMAILING OR PER-CUSTOMER DELIVERY WAS SELECTED
             If OptionsForm.optPrint.Checked Or _
                 OptionsForm.optPDF.Checked Or _
-                OptionsForm.optEmail.Checked Then
+                OptionsForm.optEmail.Checked Or _
+                OptionsForm.optCustDelMethod.Checked Then
                 Me.Close()
             End If
 
@@ -661,8 +667,10 @@ Public Class frmRptCustStatSales
                 ' single-header layout, instead of the preview document. PDF and Word use the
                 ' preview as shown.
                 LoadReportToExport(ctrl.Parent.Text)
-                clExportReports.arSectionExportToExcel(strFileName, aReportExport.Document, True, Nothing, "", False, _
-                    "", False, clExportReports.EnumPasswordType.None)
+                If aReportExport IsNot Nothing Then
+                    clExportReports.arSectionExportToExcel(strFileName, aReportExport.Document, True, Nothing, "", False, _
+                        "", False, clExportReports.EnumPasswordType.None)
+                End If
             End If
         Next
 
@@ -707,8 +715,10 @@ Public Class frmRptCustStatSales
         For Each ctrl As Control In tcActive.TabPages(tcActive.SelectedIndex).Controls
             If TypeOf ctrl Is Viewer Then
                 LoadReportToExport(ctrl.Parent.Text)
-                clExportReports.arSectionExportToExcel(strFileName, aReportExport.Document, False, Nothing, _
-                    "", False, "", False, clExportReports.EnumPasswordType.None)
+                If aReportExport IsNot Nothing Then
+                    clExportReports.arSectionExportToExcel(strFileName, aReportExport.Document, False, Nothing, _
+                        "", False, "", False, clExportReports.EnumPasswordType.None)
+                End If
             End If
         Next
 
@@ -744,7 +754,7 @@ Public Class frmRptCustStatSales
     ''' <summary>
     ''' Rebuilds one customer's statement, named by the tab text, into aReportExport for Excel
     ''' output. Text does not wrap and repeated headers are hidden. On error it shows the message
-    ''' and leaves aReportExport as it was.
+    ''' and sets aReportExport to Nothing.
     ''' </summary>
     Public Sub LoadReportToExport(ByVal OldItem As String)
         ' Reset before Run so RemovePageHeader counts this report's pages from 1.
@@ -1025,15 +1035,16 @@ Public Class frmRptCustStatSales
                     End If
                 Next
             Next
-            ' Must be attached before Run, because the page hiding happens as each page starts.
-            AddHandler aReportExport.PageStart, AddressOf RemovePageHeader
             ' Make sure the report is in memory before exporting it.
             ' So we can add it to the export filter.
             Viewer1.LoadDocument(aReportExport)
+            ' Must be attached before Run, because the page hiding happens as each page starts.
+            AddHandler aReportExport.PageStart, AddressOf RemovePageHeader
             ' The export reads aReportExport.Document, so the report must be run before this
             ' method returns.
             aReportExport.Run()
         Catch ex As Exception
+            aReportExport = Nothing
             ErrorDialog.Show(ex, Me, False)
             Exit Sub
         Finally
