@@ -107,10 +107,9 @@ Partial Public Class frmRptCustStatements
                 strPeriod4Name = pPeriod2 + 1 & " - " & pPeriod3 & " Over"
                 thirdPeriodEndDate = DateAdd(DateInterval.Day, (pPeriod3 * -1), OptionsForm.dtpAsAt.Value)
                 strPeriod5Name = pPeriod3 + 1 & "+ Over"
-                ' In due-date mode the fourth end date counts back from thirdPeriodEndDate, not
-                ' from the as-at date. With periods 30, 60 and 90 it is 90 + (90 - 60) = 120 days
-                ' before the third end date, which is 210 days before the as-at date.
-                fourthPeriodEndDate = DateAdd(DateInterval.Day, ((pPeriod3 + (pPeriod3 - pPeriod2)) * -1), thirdPeriodEndDate)
+                ' In due-date mode the fourth end date counts back from the as-at date. With
+                ' periods 30, 60 and 90 it is 90 + (90 - 60) = 120 days before the as-at date.
+                fourthPeriodEndDate = DateAdd(DateInterval.Day, ((pPeriod3 + (pPeriod3 - pPeriod2)) * -1), OptionsForm.dtpAsAt.Value)
             End If
 
 
@@ -318,9 +317,12 @@ Partial Public Class frmRptCustStatements
                     Try
                         For Each row As DataRow In crReport.tblCompany
                             If Not IsDBNull(row("imgLogo")) Then
-                                Dim memoryStream As System.IO.MemoryStream = New System.IO.MemoryStream(CType(row("imgLogo"), Byte()))
-                                Dim treeViewImg As Object = New Bitmap(memoryStream)
-                                row("imgLogo") = ImageHelper.ConvertImage(treeViewImg, 120, 120, 100, "")
+                                Using memoryStream As System.IO.MemoryStream = New System.IO.MemoryStream(CType(row("imgLogo"), Byte()))
+                                    Using bmpLogo As New Bitmap(memoryStream)
+                                        Dim treeViewImg As Object = bmpLogo
+                                        row("imgLogo") = ImageHelper.ConvertImage(treeViewImg, 120, 120, 100, "")
+                                    End Using
+                                End Using
                             End If
                         Next
                     Catch
