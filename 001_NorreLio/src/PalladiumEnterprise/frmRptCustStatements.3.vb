@@ -571,8 +571,12 @@ Partial Public Class frmRptCustStatements
                             ' The logo is converted through ImageHelper. If conversion fails, the
                             ' stored bytes stay and the statement still builds.
                             If Not IsDBNull(p("imgLogo")) Then
-                                Dim img As Object = New System.Drawing.Bitmap(New System.IO.MemoryStream(CType(p("imgLogo"), Byte())))
-                                p("imgLogo") = ImageHelper.ConvertImage(img, 120, 120, 100, "")
+                                Using msLogo As New System.IO.MemoryStream(CType(p("imgLogo"), Byte()))
+                                    Using bmpLogo As New System.Drawing.Bitmap(msLogo)
+                                        Dim img As Object = bmpLogo
+                                        p("imgLogo") = ImageHelper.ConvertImage(img, 120, 120, 100, "")
+                                    End Using
+                                End Using
                             End If
                         Next
                     Catch
@@ -616,9 +620,9 @@ Partial Public Class frmRptCustStatements
                                 ",T1.strCustName,tblCustomers.strCustDesc FROM tblCustTrans T1 INNER JOIN tblCustTransDT T2 ON T1.lngCustTrID = T2.lngCustTrID INNER JOIN tblCustomers ON T1.strCustName = tblCustomers.strCustName " &
                                 "WHERE (T1.strCustName = @SQCustName OR T1.strCustName IN (SELECT strCustName FROM tblCustomers WHERE strParentCust = ( 	SELECT strCustName FROM tblCustomers WHERE strCustName = @SQCustName AND intNAPrintMethod = @SQConsolidated )))	AND T2.bitReversed = 0 AND T2.dteJournalDate <= @SQFinish " &
                                 "AND (T1.strOrdDocID IS NULL OR (T1.strInvDocID IS NOT NULL AND T1.strOrdDocID IS NOT NULL)) GROUP BY T1.strCustName ,tblCustomers.strCustDesc " &
-                                "UNION SELECT ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T2.dteJournalDate, @SQStart) > 0 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decTotalBalance " &
-                                ",ISNULL(SUM(CASE 	WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) <= 0 THEN CASE T2.bitIsForeign	WHEN 0 THEN T2.decAmount ELSE T2.decAmountF	END	ELSE 0	END), 0) AS decCurrent" &
-                                ",ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) > 0	AND DATEDIFF(DAY, T1.dteDueDate, @SQFinish) < @SQPeriod1 THEN CASE T2.bitIsForeign	WHEN 0 THEN T2.decAmount ELSE T2.decAmountF	END	ELSE 0 END), 0) AS decPeriod2" &
+                                "UNION ALL SELECT ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T2.dteJournalDate, @SQStart) > 0 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decTotalBalance " &
+                                ",ISNULL(SUM(CASE 	WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) < 0 THEN CASE T2.bitIsForeign	WHEN 0 THEN T2.decAmount ELSE T2.decAmountF	END	ELSE 0	END), 0) AS decCurrent" &
+                                ",ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) >= 0	AND DATEDIFF(DAY, T1.dteDueDate, @SQFinish) < @SQPeriod1 THEN CASE T2.bitIsForeign	WHEN 0 THEN T2.decAmount ELSE T2.decAmountF	END	ELSE 0 END), 0) AS decPeriod2" &
                                 ",ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) >= @SQPeriod1 AND DATEDIFF(DAY, T1.dteDueDate, @SQFinish) < @SQPeriod2 THEN CASE T2.bitIsForeign WHEN 0	THEN T2.decAmount ELSE T2.decAmountF END ELSE 0	END), 0) AS decPeriod3" &
                                 ",ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) >= @SQPeriod2 AND DATEDIFF(DAY, T1.dteDueDate, @SQFinish) < @SQPeriod3 THEN CASE T2.bitIsForeign WHEN 0	THEN T2.decAmount ELSE T2.decAmountF END ELSE 0	END), 0) AS decPeriod4" &
                                 ",ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T1.dteDueDate, @SQFinish) >= @SQPeriod3 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decPeriod5 " &
@@ -649,7 +653,7 @@ Partial Public Class frmRptCustStatements
                                 ",T1.strCustName,tblCustomers.strCustDesc FROM tblCustTrans T1 INNER JOIN tblCustTransDT T2 ON T1.lngCustTrID = T2.lngCustTrID INNER JOIN tblCustomers ON T1.strCustName = tblCustomers.strCustName " &
                                 "WHERE (T1.strCustName = @SQCustName OR T1.strCustName IN (SELECT strCustName FROM tblCustomers WHERE strParentCust = ( SELECT strCustName	FROM tblCustomers WHERE strCustName = @SQCustName AND intNAPrintMethod = @SQConsolidated) )) AND T2.bitReversed = 0	AND T2.dteJournalDate <= @SQFinish	" &
                                 "AND (T1.strOrdDocID IS NULL OR (T1.strInvDocID IS NOT NULL AND T1.strOrdDocID IS NOT NULL)) GROUP BY T1.strCustName ,tblCustomers.strCustDesc " &
-                                "UNION SELECT ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T2.dteJournalDate, @SQStart) > 0 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decTotalBalance " &
+                                "UNION ALL SELECT ISNULL(SUM(CASE WHEN DATEDIFF(DAY, T2.dteJournalDate, @SQStart) > 0 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decTotalBalance " &
                                 ",ISNULL(SUM(CASE WHEN DATEDIFF(MONTH, @SQFinish, T1.dteJournalDate) >= 0 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decCurrent " &
                                 ",ISNULL(SUM(CASE WHEN DATEDIFF(MONTH, @SQFinish, T1.dteJournalDate) = - 1 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decPeriod2 " &
                                 ",ISNULL(SUM(CASE WHEN DATEDIFF(MONTH, @SQFinish, T1.dteJournalDate) = - 2 THEN CASE T2.bitIsForeign WHEN 0 THEN T2.decAmount ELSE T2.decAmountF END ELSE 0 END), 0) AS decPeriod3 " &
@@ -1932,6 +1936,8 @@ skip:
                             ' Any failure while setting the printer becomes
                             ' InvalidPrinterException. The outer Catch then ends the whole run,
                             ' not just this customer.
+                            rptProd.Close()
+                            rptProd.Dispose()
                             Throw New InvalidPrinterException(_clsFormsSets.PrinterST)
                         End Try
                     End If
@@ -2024,6 +2030,8 @@ skip:
                                     ' below, which sends it as well.
                                     rptProd.PrintToPrinter(1, True, 0, 0)
                                 Case Else
+                                    rptProd.Close()
+                                    rptProd.Dispose()
                                     Throw New ArgumentException("Delivery Method " & intDelMethod & " is invalid.")
                             End Select
                         ElseIf Not OptionsForm.optEmail.Checked Then
@@ -2107,8 +2115,12 @@ bbfDone:
                     Try
                         For Each p As DataRow In dsCust.tblCompany
                             If Not IsDBNull(p("imgLogo")) Then
-                                Dim img As Object = New System.Drawing.Bitmap(New System.IO.MemoryStream(CType(p("imgLogo"), Byte())))
-                                p("imgLogo") = ImageHelper.ConvertImage(img, 120, 120, 100, "")
+                                Using msLogo As New System.IO.MemoryStream(CType(p("imgLogo"), Byte()))
+                                    Using bmpLogo As New System.Drawing.Bitmap(msLogo)
+                                        Dim img As Object = bmpLogo
+                                        p("imgLogo") = ImageHelper.ConvertImage(img, 120, 120, 100, "")
+                                    End Using
+                                End Using
                             End If
                         Next
                     Catch
@@ -2384,6 +2396,8 @@ bbfDone:
                         Try
                             rptProd.PrintOptions.PrinterName = _clsFormsSets.PrinterST
                         Catch e As Exception
+                            rptProd.Close()
+                            rptProd.Dispose()
                             Throw New InvalidPrinterException(_clsFormsSets.PrinterST)
                         End Try
                     End If
@@ -2464,6 +2478,8 @@ bbfDone:
                                     rptProd.PrintToPrinter(1, True, 0, 0)
                                     PrintOverdueInvoices(strAttachmentRemainder, lstItem.Text)
                                 Case Else
+                                    rptProd.Close()
+                                    rptProd.Dispose()
                                     Throw New ArgumentException("Delivery Method " & intDelMethod & " is invalid.")
                             End Select
                         ElseIf Not OptionsForm.optEmail.Checked Then
