@@ -156,6 +156,7 @@ Partial Public Class frmRptCustStatements
 
             For Each strINVno As String In invoiceList
                 Dim ReportDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                Try
                 ' The report is loaded from a temporary copy, so the form file itself is not held
                 ' open while printing.
                 ReportDoc.Load(strFormName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
@@ -238,6 +239,10 @@ Partial Public Class frmRptCustStatements
 
                 ' Prints one collated copy; a start and end page of 0 mean all pages.
                 ReportDoc.PrintToPrinter(1, True, 0, 0)
+                Finally
+                    ReportDoc.Close()
+                    ReportDoc.Dispose()
+                End Try
             Next
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
@@ -280,6 +285,7 @@ Partial Public Class frmRptCustStatements
 
             For Each strINVNo As String In invoiceList
                 Dim ReportDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                Try
                 ReportDoc.Load(strFormName, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
 
                 Dim dsInv As dsInvoice = uFillDataInvoice(mSysVariables.PL_LogoARInvoices, strINVNo, strCustName)
@@ -351,10 +357,12 @@ Partial Public Class frmRptCustStatements
                 'Add to paths
                 attachmentPaths.Add(strReportPath)
 
+                Finally
                 ' Closing and disposing each document releases its temporary copy before the next
                 ' one is loaded.
                 ReportDoc.Close()
                 ReportDoc.Dispose()
+                End Try
             Next
 
             Return attachmentPaths
