@@ -184,8 +184,9 @@ Partial Public Class frmRptCustStatements
                     If Not IsDBNull(r("imgLogo")) Then
                         ' The report gets the converted bytes in place of the stored logo. A
                         ' failure here leaves the original bytes in place.
-                        Dim MyImage = New Bitmap(New MemoryStream(CType(r("imgLogo"), Byte())))
-                        r("imgLogo") = ImageHelper.ConvertImage(MyImage, 120, 120, 100, "")
+                        Using ms As New MemoryStream(CType(r("imgLogo"), Byte())), MyImage As New Bitmap(ms)
+                            r("imgLogo") = ImageHelper.ConvertImage(MyImage, 120, 120, 100, "")
+                        End Using
                     End If
                 Next
             Catch ex As Exception
@@ -197,22 +198,25 @@ Partial Public Class frmRptCustStatements
                 ' Line images are converted only when the company option is on and the part has a
                 ' default image.
                 If r("bitShowImage") = True And Not IsDBNull(r("imgImage")) Then
-                    Dim MyImage = New Bitmap(New MemoryStream(CType(r("imgImage"), Byte())))
-                    r("imgImage") = ImageHelper.ConvertImage(MyImage, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                    Using ms As New MemoryStream(CType(r("imgImage"), Byte())), MyImage As New Bitmap(ms)
+                        r("imgImage") = ImageHelper.ConvertImage(MyImage, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                    End Using
                 End If
 
                 ' Stored HTML is reduced to plain text so the report shows no markup.
                 ' strExtendedDesc is an alias of the same column and is converted separately.
                 If Not IsDBNull(r("strPartExtendedDesc")) Then
-                    Dim richText As New DevExpress.XtraRichEdit.RichEditControl()
-                    richText.HtmlText = r("strPartExtendedDesc")
-                    r("strPartExtendedDesc") = richText.Text
+                    Using richText As New DevExpress.XtraRichEdit.RichEditControl()
+                        richText.HtmlText = r("strPartExtendedDesc")
+                        r("strPartExtendedDesc") = richText.Text
+                    End Using
                 End If
 
                 If Not IsDBNull(r("strExtendedDesc")) Then
-                    Dim richText As New DevExpress.XtraRichEdit.RichEditControl()
-                    richText.HtmlText = r("strExtendedDesc")
-                    r("strExtendedDesc") = richText.Text
+                    Using richText As New DevExpress.XtraRichEdit.RichEditControl()
+                        richText.HtmlText = r("strExtendedDesc")
+                        r("strExtendedDesc") = richText.Text
+                    End Using
                 End If
             Next
 
@@ -221,9 +225,10 @@ Partial Public Class frmRptCustStatements
                 ' Location rows carry their own extended description and need the same
                 ' HTML-to-text conversion.
                 If Not IsDBNull(r("strExtendedDesc")) Then
-                    Dim richText As New DevExpress.XtraRichEdit.RichEditControl()
-                    richText.HtmlText = r("strExtendedDesc")
-                    r("strExtendedDesc") = richText.Text
+                    Using richText As New DevExpress.XtraRichEdit.RichEditControl()
+                        richText.HtmlText = r("strExtendedDesc")
+                        r("strExtendedDesc") = richText.Text
+                    End Using
                 End If
             Next
 
@@ -317,7 +322,7 @@ Partial Public Class frmRptCustStatements
             cmdSumPayments.Parameters.AddWithValue("@SQperiodEndDate", PeriodEndDate)
             Using reader As SqlDataReader = cmdSumPayments.ExecuteReader()
                 While (reader.Read())
-                    decPaymentsMade = CDec(reader.Item(0))
+                    If Not reader.IsDBNull(0) Then decPaymentsMade = CDec(reader.Item(0))
                 End While
                 reader.Close()
             End Using
@@ -341,11 +346,11 @@ Partial Public Class frmRptCustStatements
             End Using
 
             ' With an instalment of 100, a last instalment of 150 and a period of 12, 5 periods
-            ' give 500 and 13 periods give 12 * 100 + 150 = 1350.
+            ' give 500, and 13 or more periods give the whole contract, 11 * 100 + 150 = 1250.
             If (nAccountingPeriods <= paymentPlan.intInstalmentPeriod) Then
                 decScheduledPayments = nAccountingPeriods * paymentPlan.decInstalmentAmount
             Else
-                decScheduledPayments = (nAccountingPeriods - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
+                decScheduledPayments = (paymentPlan.intInstalmentPeriod - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
             End If
 
             ' For example, scheduled 500, payments 700, deposit 300 and penalties 20 give 500 -
