@@ -18,6 +18,7 @@ Public Class frmRptCustStatementsSetup
     Private blnAllowReceiptOnSalesOrder As Boolean = False
     Private blnIsToolTipShown As Boolean = False
     Private blnIsFirstRun As Boolean = True
+    Private blnPeriodsLoaded As Boolean = False
 
 #Region " Form Opeing/Closing "
     Private Sub frmRptCustStatementsSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -229,13 +230,16 @@ Public Class frmRptCustStatementsSetup
                 End Using
                 ' Each assignment fires the period handlers, which can push the later periods up
                 ' and move the period dates. For example, setting period 1 to 30 while period 2 is
-                ' still 0 first bumps period 2 to 60, before the stored value replaces it. Each
-                ' reload also replaces any periods edited on the form with the stored ones. A
-                ' stored value above 365 makes the assignment throw, and the catch below reports
-                ' it.
-                nudPeriod1.Value = intDays
-                nudPeriod2.Value = intDays2
-                nudPeriod3.Value = intDays3
+                ' still 0 first bumps period 2 to 60, before the stored value replaces it. The
+                ' stored periods are applied on the first load only, so periods edited on the form
+                ' are kept. A stored value above 365 makes the assignment throw, and the catch
+                ' below reports it.
+                If Not blnPeriodsLoaded Then
+                    blnPeriodsLoaded = True
+                    nudPeriod1.Value = intDays
+                    nudPeriod2.Value = intDays2
+                    nudPeriod3.Value = intDays3
+                End If
 
             End If
         Catch ex As Exception
@@ -631,7 +635,7 @@ Public Class frmRptCustStatementsSetup
         ' 60 moves period 2 to 100. That change cascades through nudPeriod2_ValueChanged to period
         ' 3.
         If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then
-            nudPeriod2.Value = CDec(CInt(nudPeriod1.Value) + intPeriodDiff)
+            nudPeriod2.Value = Math.Min(CDec(CInt(nudPeriod1.Value) + intPeriodDiff), nudPeriod2.Maximum)
         End If
 
         dtpPeriod1.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod1.Value) * -1), dtpAsAt.Value)
@@ -641,12 +645,12 @@ Public Class frmRptCustStatementsSetup
     Private Sub nudPeriod2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudPeriod2.ValueChanged
 
         ' Lowering period 2 below period 1 resets it to period 1 plus 30. Otherwise, if period 2
-        ' now exceeds period 3, period 3 is pushed to period 2 plus 30.
+        ' now exceeds period 3, period 3 is pushed to period 2 plus 30, up to its maximum.
         If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then
-            nudPeriod2.Value = CDec(CInt(nudPeriod1.Value) + intPeriodDiff)
+            nudPeriod2.Value = Math.Min(CDec(CInt(nudPeriod1.Value) + intPeriodDiff), nudPeriod2.Maximum)
 
         ElseIf CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then
-            nudPeriod3.Value = CDec(CInt(nudPeriod2.Value) + intPeriodDiff)
+            nudPeriod3.Value = Math.Min(CDec(CInt(nudPeriod2.Value) + intPeriodDiff), nudPeriod3.Maximum)
 
         End If
 
@@ -658,7 +662,7 @@ Public Class frmRptCustStatementsSetup
 
         ' Lowering period 3 below period 2 resets it to period 2 plus 30.
         If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then
-            nudPeriod3.Value = CDec(CInt(nudPeriod2.Value) + intPeriodDiff)
+            nudPeriod3.Value = Math.Min(CDec(CInt(nudPeriod2.Value) + intPeriodDiff), nudPeriod3.Maximum)
         End If
 
         dtpPeriod3.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod3.Value) * -1), dtpAsAt.Value)
@@ -782,7 +786,7 @@ Public Class frmRptCustStatementsSetup
 
         Dim myControl As Control
 
-        myControl = Me.GetChildAtPoint(e.Location)
+        myControl = Panel1.GetChildAtPoint(e.Location)
 
         If Not myControl Is Nothing Then
             If chkOpenSalesOrder.Enabled = False AndAlso Not blnIsToolTipShown Then
