@@ -225,7 +225,7 @@ Public Class frmRptCustTransSetup
     ''' </summary>
     Private Sub Panel1_MouseMove(sender As Object, e As MouseEventArgs) Handles Panel1.MouseMove
         Dim ctrl As Control = Nothing
-        ctrl = Me.GetChildAtPoint(e.Location)
+        ctrl = Panel1.GetChildAtPoint(e.Location)
         If ctrl IsNot Nothing Then
             If chkOpenSalesOrder.Enabled = False Then
                 If Not blnIsToolTipShown Then
