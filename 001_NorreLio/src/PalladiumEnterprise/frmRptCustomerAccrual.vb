@@ -36,8 +36,13 @@ Public Class frmRptCustomerAccrual
         Dim myForm As frmRptCustomerAccrualSetup
         ' Reuses the earlier setup form so the previous selections and date are shown again.
         If OptionsForm Is Nothing Then myForm = New frmRptCustomerAccrualSetup Else myForm = OptionsForm
+        Dim wasByCustomer As Boolean = myForm.optByCustomer.Checked
+        Dim wasByItem As Boolean = myForm.optByItem.Checked
 
         If myForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+            ' The report type chosen before the dialog is put back, so it still matches the built reports.
+            If wasByCustomer Then myForm.optByCustomer.Checked = True
+            If wasByItem Then myForm.optByItem.Checked = True
             ' Cancelling closes the window only when no options were ever accepted or the viewer
             ' holds no pages. Otherwise the current report stays on screen.
             If OptionsForm Is Nothing Or Viewer1.Document.Pages.Count = 0 Then Me.Close() : Exit Sub
