@@ -8,6 +8,8 @@ Public Class frmRptDocTrans
 
     Dim OptionsForm As frmRptDocTransSetup
     Dim aReport As arDocTrans
+    Dim ShownStart As Date
+    Dim ShownFinish As Date
 
 #Region " Button Code "
 
@@ -218,6 +220,8 @@ Public Class frmRptDocTrans
             aReport.Footer.Value = PL_ReportFooter
 
             Me.Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
 
         Catch ex As Exception
             ' Errors, including the blank-report exception below, go back to the setup dialog so
@@ -273,7 +277,7 @@ Public Class frmRptDocTrans
 
         ' The link text is read as the journal ID taken from column 5, and the journal opens over
         ' the same date range as this report.
-        Dim frm As frmRptJournal = New frmRptJournal(CInt(e.HyperLink), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, "Current", New Decimal(1), False)
+        Dim frm As frmRptJournal = New frmRptJournal(CInt(e.HyperLink), ShownStart, ShownFinish, "Current", New Decimal(1), False)
         frm.Show(Me)
     End Sub
 End Class
