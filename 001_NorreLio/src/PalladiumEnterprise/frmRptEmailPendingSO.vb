@@ -122,6 +122,8 @@ Public Class frmRptEmailPendingSO
             'Refresh Data
             OptionsForm = tmpOptionsForm
             RefreshForm()
+            ' A preview in which every customer failed leaves no tab, so the form closes as before.
+            If OptionsForm.optPreview.Checked AndAlso tcActive.TabPages.Count = 0 Then Me.Close()
         End If
     End Sub
 
@@ -299,7 +301,8 @@ Public Class frmRptEmailPendingSO
             Params.AddValue(mSysVariables.PL_CurrentCompanyName)
             aReportDT.CoName.Value = mSysVariables.PL_CurrentCompanyName
             ' The empty check comes after the merge. An empty result still throws
-            ' NoDataFoundException, which the catch turns into an error dialog and a form close.
+            ' NoDataFoundException, which the catch turns into an error dialog, and a form close
+            ' unless previewing.
             If myDataSet.Tables("tblPendingSO").Rows.Count = 0 Then
                 Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
@@ -308,7 +311,7 @@ Public Class frmRptEmailPendingSO
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
-            Me.Close()
+            If Not OptionsForm.optPreview.Checked Then Me.Close()
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -342,8 +345,10 @@ Public Class frmRptEmailPendingSO
                         Dim bm As Object
                         ' Any decode or resize failure leaves the loop at that row. Later rows
                         ' keep their original bytes, and the report still runs.
-                        bm = New System.Drawing.Bitmap(New System.IO.MemoryStream(CType(row("imgLogo"), Byte())))
-                        row("imgLogo") = ImageHelper.ConvertImage(CType(bm, Drawing.Bitmap), 120, 120, 100, "")
+                        Using ms As New System.IO.MemoryStream(CType(row("imgLogo"), Byte())), bmp As New System.Drawing.Bitmap(ms)
+                            bm = bmp
+                            row("imgLogo") = ImageHelper.ConvertImage(CType(bm, Drawing.Bitmap), 120, 120, 100, "")
+                        End Using
                     End If
                 Next
             Catch
@@ -390,7 +395,7 @@ Public Class frmRptEmailPendingSO
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
-            Me.Close()
+            If Not OptionsForm.optPreview.Checked Then Me.Close()
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -783,9 +788,9 @@ Public Class frmRptEmailPendingSO
                 ' through LoadReportToExport rather than taken from the viewer. If that call fails
                 ' it shows an error and leaves the export fields as they were.
                 LoadReportToExport(cControl.Parent.Text)
-                If OptionsForm.optSummary.Checked Then
+                If OptionsForm.optSummary.Checked AndAlso aReportExport IsNot Nothing Then
                     clExportReports.arSectionExportToExcel(strDefaultFileNames, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
-                ElseIf OptionsForm.optDetail.Checked Then
+                ElseIf OptionsForm.optDetail.Checked AndAlso aReportDTExport IsNot Nothing Then
                     clExportReports.arSectionExportToExcel(strDefaultFileNames, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 End If
             End If
@@ -815,9 +820,9 @@ Public Class frmRptEmailPendingSO
         For Each cControl As Control In tcActive.TabPages(tcActive.SelectedIndex).Controls
             If TypeOf cControl Is GrapeCity.ActiveReports.Viewer.Win.Viewer Then
                 LoadReportToExport(cControl.Parent.Text)
-                If OptionsForm.optSummary.Checked Then
+                If OptionsForm.optSummary.Checked AndAlso aReportExport IsNot Nothing Then
                     clExportReports.arSectionExportToExcel(strDefaultFileNames, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
-                ElseIf OptionsForm.optDetail.Checked Then
+                ElseIf OptionsForm.optDetail.Checked AndAlso aReportDTExport IsNot Nothing Then
                     clExportReports.arSectionExportToExcel(strDefaultFileNames, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 End If
             End If
@@ -866,8 +871,10 @@ Public Class frmRptEmailPendingSO
                     Dim bm As Object
                     For Each row As DataRow In aDataSet.tblCompany.Rows
                         If Not IsDBNull(row("imgLogo")) Then
-                            bm = New System.Drawing.Bitmap(New System.IO.MemoryStream(CType(row("imgLogo"), Byte())))
-                            row("imgLogo") = ImageHelper.ConvertImage(CType(bm, Drawing.Bitmap), 120, 120, 100, "")
+                            Using ms As New System.IO.MemoryStream(CType(row("imgLogo"), Byte())), bmp As New System.Drawing.Bitmap(ms)
+                                bm = bmp
+                                row("imgLogo") = ImageHelper.ConvertImage(CType(bm, Drawing.Bitmap), 120, 120, 100, "")
+                            End Using
                         End If
                     Next
                 Catch
@@ -925,6 +932,7 @@ Public Class frmRptEmailPendingSO
                 AddHandler aReportExport.PageStart, AddressOf RemovePageHeader
                 aReportExport.Run()
             Catch ex As Exception
+                aReportExport = Nothing
                 ErrorDialog.Show(ex, Me, False)
             Finally
                 Try
@@ -991,6 +999,7 @@ Public Class frmRptEmailPendingSO
                 AddHandler aReportDTExport.PageStart, AddressOf RemovePageHeader
                 aReportDTExport.Run()
             Catch ex As Exception
+                aReportDTExport = Nothing
                 ErrorDialog.Show(ex, Me, False)
             Finally
                 Try
