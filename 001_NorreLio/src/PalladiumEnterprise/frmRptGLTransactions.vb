@@ -426,6 +426,7 @@ Public Class frmRptGLTransactions
     Private Sub tsmEmail_Excel_Click(sender As Object, e As EventArgs) Handles tsmEmail_Excel.Click
         Dim strReportTitle As String = $"{PL_CurrentCompanyName} - {Me.Text}"
         ' Excel uses aReportExport, whose text wraps and whose repeated page headers are hidden.
+        If aReportExport Is Nothing Then Exit Sub
         arSectionExportToExcel(strReportTitle, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
@@ -441,6 +442,7 @@ Public Class frmRptGLTransactions
 
     Private Sub tsmExport_Excel_Click(sender As Object, e As EventArgs) Handles tsmExport_Excel.Click
         Dim strReportTitle As String = $"{PL_CurrentCompanyName} - {Me.Text}"
+        If aReportExport Is Nothing Then Exit Sub
         arSectionExportToExcel(strReportTitle, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
