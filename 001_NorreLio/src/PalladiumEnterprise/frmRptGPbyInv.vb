@@ -162,15 +162,16 @@ Public Class frmRptGPbyInv
                     ' filter below.
                     If Not OptionsForm.optAll.Checked And ((OptionsForm.optSelected.Checked = True And OptionsForm.lvwNames.Items.Count <> OptionsForm.lvwNames.SelectedItems.Count)) Or OptionsForm.optSearch.Checked = True Then
 
-                        strSQL &= " AND tblInvoiceDoc.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))"
+                        strSQL &= " AND tblInvoiceDoc.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ','))"
 
                         Dim vNames As New List(Of String)
                         For Each myListItem As ListViewItem In OptionsForm.lvwNames.SelectedItems
-                            vNames.Add(myListItem.Text)
+                            vNames.Add(myListItem.Text.Replace(",", "@;@"))
                         Next
                         ' All picked names go as one comma-joined parameter that
                         ' fnSplitStringAsTable splits on the server. This keeps the query
-                        ' parameterised for any number of names.
+                        ' parameterised for any number of names. A comma inside a name is sent as
+                        ' "@;@" and restored after the split.
                         sqlComm.Parameters.AddWithValue("@SQCustName", String.Join(",", vNames.ToArray()))
                     ElseIf OptionsForm.chkInactive.Checked = False Then
                         ' Without the inactive option, only customers with bitInactive = 0 are
@@ -247,11 +248,11 @@ Public Class frmRptGPbyInv
                     strSQL &= " WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd)"
                     If Not OptionsForm.optAll.Checked And ((OptionsForm.optSelected.Checked = True And OptionsForm.lvwNames.Items.Count <> OptionsForm.lvwNames.SelectedItems.Count)) Or OptionsForm.optSearch.Checked = True Then
 
-                        strSQL &= " AND tblInvoiceDoc.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))"
+                        strSQL &= " AND tblInvoiceDoc.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ','))"
 
                         Dim vNames As New List(Of String)
                         For Each myListItem As ListViewItem In OptionsForm.lvwNames.SelectedItems
-                            vNames.Add(myListItem.Text)
+                            vNames.Add(myListItem.Text.Replace(",", "@;@"))
                         Next
                         sqlComm.Parameters.AddWithValue("@SQCustName", String.Join(",", vNames.ToArray()))
                     ElseIf OptionsForm.chkInactive.Checked = False Then
@@ -337,7 +338,7 @@ Public Class frmRptGPbyInv
         Dim strReportTitle As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Text)
         ' Excel uses the separate export copy with word wrap and page-header suppression. PDF and
         ' Word use the viewer's document as shown.
-        If OptionsForm.optSummary.Checked Then
+        If aReportExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(strReportTitle, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strReportTitle, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -364,7 +365,7 @@ Public Class frmRptGPbyInv
 
     Private Sub tsmExport_Excel_Click(sender As System.Object, e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim strReportTitle As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Text)
-        If OptionsForm.optSummary.Checked Then
+        If aReportExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(strReportTitle, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strReportTitle, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -420,6 +421,7 @@ Public Class frmRptGPbyInv
 
         If OptionsForm.optSummary.Checked Then
             aReportExport = New arInvoiceGPSum
+            aReportDTExport = Nothing
             aReportExport.DsInvoiceGPSum1.Merge(dataSet)
 
             aReportExport.CoName.Value = mSysVariables.PL_CurrentCompanyName
@@ -456,6 +458,7 @@ Public Class frmRptGPbyInv
 
         Else
             aReportDTExport = New arInvoiceGP
+            aReportExport = Nothing
             aReportDTExport.DsInvoiceGP1.Merge(dataSet)
 
             aReportDTExport.CoName.Value = mSysVariables.PL_CurrentCompanyName
