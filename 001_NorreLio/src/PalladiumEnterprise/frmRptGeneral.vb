@@ -237,8 +237,8 @@ Public Class frmRptGeneral
                 End If
                 'Add parameters.
                 cmdAccount.Parameters.AddWithValue("@SQAcct", strGLNumber)
-                Dim decOpenBalance As Decimal
-                Dim intAccType As Integer
+                Dim decOpenBalance As Decimal = 0D
+                Dim intAccType As Integer = 0
                 ' Each reader is closed before the next command runs on the same shared
                 ' connection, because a SqlConnection without MARS allows only one open reader at
                 ' a time.
@@ -358,7 +358,7 @@ Public Class frmRptGeneral
                 cmdAcctDetails.Parameters.AddWithValue("@SQModule", clGLEntry.JournalModule.aecjm_GeneralJournal)
                 Using rdrAcctDetails As SqlClient.SqlDataReader = cmdAcctDetails.ExecuteReader()
                     'If there are rows insert them.
-                    If OptionsForm.chkOmitClosingBal.Checked And (decBalBroughtFD > 0 Or rdrAcctDetails.HasRows) Then
+                    If OptionsForm.chkOmitClosingBal.Checked And (decBalBroughtFD <> 0 Or rdrAcctDetails.HasRows) Then
                         ' The balance-forward row carries 0 for the journal number, debit and
                         ' credit. Its amount column holds the brought-forward total.
                         Dim newRow As DataRow = rptDs.tblGeneral.Rows.Add
