@@ -12,8 +12,8 @@ Public Class frmRptGeneralDpt
     'Variables used when called as a drill-down
     Private _boolFromDrillDown As Boolean = False
     ''' <summary>
-    ''' This is a comma-separated list of account/department keys such as "4000/2". It is matched
-    ''' whole in the opening query and split in the journal queries.
+    ''' This is a comma-separated list of account/department keys such as "4000/2". It is split in
+    ''' the opening query and in the journal queries.
     ''' </summary>
     Private _intGLNumber As String = String.Empty
     Private _strDescription As String = ""
@@ -130,6 +130,8 @@ Public Class frmRptGeneralDpt
 
         If OptionsDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             OptionsForm = OptionsDialog
+            ' Choices made in the dialog replace a drill-down's fixed account and dates.
+            _boolFromDrillDown = False
             RefreshForm()
         Else
             If OptionsForm Is Nothing Or Viewer1.Document.Pages.Count = 0 Then Me.Close()
@@ -195,8 +197,8 @@ Public Class frmRptGeneralDpt
                     End If
                     cmdDeptOpening.Parameters.AddWithValue("@SQAcct", strAcct)
                     cmdDeptOpening.Parameters.AddWithValue("@SQDept", strDep)
-                    Dim Opening As Decimal
-                    Dim AccType As Integer
+                    Dim Opening As Decimal = 0
+                    Dim AccType As Integer = 0
                     Using Reader As SqlDataReader = cmdDeptOpening.ExecuteReader()
                         ' If more than one row matches, the values from the last row are kept.
                         While Reader.Read
@@ -341,19 +343,19 @@ Public Class frmRptGeneralDpt
                 cmdDeptOpening.CommandTimeout = PL_ReportTimeout
                 cmdDeptOpening.Connection = cn
                 If _strYear = "Current" Then
-                    cmdDeptOpening.CommandText = "SELECT tblAccountsDept.decOpenBalance, tblAccounts.intAccType, tblAccounts.strDesc FROM tblAccountsDept INNER JOIN tblAccounts ON tblAccountsDept.intGLNumber = tblAccounts.intGLNumber WHERE tblAccountsDept.strAcctDept = @SQAcct"
+                    cmdDeptOpening.CommandText = "SELECT tblAccountsDept.decOpenBalance, tblAccounts.intAccType, tblAccounts.strDesc, tblAccountsDept.strAcctDept FROM tblAccountsDept INNER JOIN tblAccounts ON tblAccountsDept.intGLNumber = tblAccounts.intGLNumber WHERE tblAccountsDept.strAcctDept IN (SELECT Value FROM [fnSplitStringAsTable]((@SQAcct),(',')))"
                     ' The Balance Forward row is dated at the start of the chosen year, not at the
                     ' report start date.
                     ToDate = mSysVariables.dteCurrentYearBegan
                 ElseIf _strYear = "Previous" Then
-                    cmdDeptOpening.CommandText = "SELECT tblAccountsDeptLY.decOpenBalance, tblAccountsLY.intAccType, tblAccountsLY.strDesc, tblAccountsDeptLY.intGLNumber FROM tblAccountsDeptLY INNER JOIN tblAccountsLY ON tblAccountsDeptLY.intGLNumber = tblAccountsLY.intGLNumber WHERE tblAccountsDeptLY.strAcctDept = @SQAcct"
+                    cmdDeptOpening.CommandText = "SELECT tblAccountsDeptLY.decOpenBalance, tblAccountsLY.intAccType, tblAccountsLY.strDesc, tblAccountsDeptLY.intGLNumber, tblAccountsDeptLY.strAcctDept FROM tblAccountsDeptLY INNER JOIN tblAccountsLY ON tblAccountsDeptLY.intGLNumber = tblAccountsLY.intGLNumber WHERE tblAccountsDeptLY.strAcctDept IN (SELECT Value FROM [fnSplitStringAsTable]((@SQAcct),(',')))"
                     ToDate = mSysVariables.dteLYStarted
                 ElseIf _strYear = "History" Then
                     Dim HistCmd As New SqlCommand("SELECT dteYearStart FROM tblAcctHist WHERE uidYearID = @SQuidYearID", cn)
                     HistCmd.Parameters.AddWithValue("@SQuidYearID", _uidYear)
                     ToDate = CDate(HistCmd.ExecuteScalar)
 
-                    cmdDeptOpening.CommandText = "SELECT tblAccountsDeptHist.decOpenBalance, tblAccountsHist.intAccType, tblAccountsHist.strDesc, tblAccountsDeptHist.intGLNumber FROM tblAccountsDeptHist INNER JOIN tblAccountsHist ON tblAccountsDeptHist.uidYearID = tblAccountsHist.uidYearID AND tblAccountsDeptHist.intGLNumber = tblAccountsHist.intGLNumber WHERE tblAccountsDeptHist.strAcctDept = @SQAcct AND tblAccountsDeptHist.uidYearID = @SQuidYearID"
+                    cmdDeptOpening.CommandText = "SELECT tblAccountsDeptHist.decOpenBalance, tblAccountsHist.intAccType, tblAccountsHist.strDesc, tblAccountsDeptHist.intGLNumber, tblAccountsDeptHist.strAcctDept FROM tblAccountsDeptHist INNER JOIN tblAccountsHist ON tblAccountsDeptHist.uidYearID = tblAccountsHist.uidYearID AND tblAccountsDeptHist.intGLNumber = tblAccountsHist.intGLNumber WHERE tblAccountsDeptHist.strAcctDept IN (SELECT Value FROM [fnSplitStringAsTable]((@SQAcct),(','))) AND tblAccountsDeptHist.uidYearID = @SQuidYearID"
                     cmdDeptOpening.Parameters.AddWithValue("@SQuidYearID", _uidYear)
                 End If
                 cmdDeptOpening.Parameters.AddWithValue("@SQAcct", strAcct)
@@ -365,7 +367,8 @@ Public Class frmRptGeneralDpt
                         dr = dsGeneralDept1.tblGeneral.Rows.Add
                         dr.Item(0) = lngRelI
                         dr.Item(1) = CInt(Reader(1))
-                        dr.Item(2) = strAcct
+                        ' Each key's row carries that key, so it heads the same group as its entries.
+                        dr.Item(2) = CStr(Reader("strAcctDept"))
                         dr.Item(3) = (Reader(2))
                         dr.Item(4) = ToDate
                         dr.Item(5) = "Balance Forward"
@@ -373,7 +376,7 @@ Public Class frmRptGeneralDpt
                         dr.Item(7) = 0
                         dr.Item(8) = 0
                         dr.Item(9) = 0
-                        dr.Item(10) = CDec(CDec(Reader(0)))
+                        dr.Item(10) = CDec(CDec(Reader(0))) / _decExchange
                     End While
                     Reader.Close()
                 End Using
@@ -404,7 +407,7 @@ Public Class frmRptGeneralDpt
                 End If
 
                 Dim cmdH As String
-                cmdH = "SELECT tblJournalHist.dteJournalDate, tblJournalHist.strComment, tblJournalHist.strSource, tblJournalHist.lngJourID, tblJournalEntHist.decDebits, tblJournalEntHist.decCredits, tblJournalEntHist.decAmount,tblAccountsHist.intAccType,(tblJournalEntHist.intGLNumber + '/' + Cast(isnull(tblJournalEntHist.intDept,0) as nvarchar(50))) AS strAcctDept FROM tblJournalHist INNER JOIN tblJournalEntHist ON tblJournalHist.lngJourID = tblJournalEntHist.lngJourID AND tblJournalHist.uidYearID = tblJournalEntHist.uidYearID INNER JOIN tblAccountsHist ON tblAccountsHist.intGLNumber = tblJournalEntHist.intGLNumber WHERE (tblJournalHist.uidYearID = @SQuidYearID) AND (((tblJournalEntHist.intGLNumber + '/' + Cast(isnull(tblJournalEntHist.intDept,0) as nvarchar(50))) IN (SELECT Value FROM [fnSplitStringAsTable]((@SQAcct),(',')))))"
+                cmdH = "SELECT tblJournalHist.dteJournalDate, tblJournalHist.strComment, tblJournalHist.strSource, tblJournalHist.lngJourID, tblJournalEntHist.decDebits, tblJournalEntHist.decCredits, tblJournalEntHist.decAmount,tblAccountsHist.intAccType,(tblJournalEntHist.intGLNumber + '/' + Cast(isnull(tblJournalEntHist.intDept,0) as nvarchar(50))) AS strAcctDept FROM tblJournalHist INNER JOIN tblJournalEntHist ON tblJournalHist.lngJourID = tblJournalEntHist.lngJourID AND tblJournalHist.uidYearID = tblJournalEntHist.uidYearID INNER JOIN tblAccountsHist ON tblAccountsHist.intGLNumber = tblJournalEntHist.intGLNumber AND tblAccountsHist.uidYearID = tblJournalEntHist.uidYearID WHERE (tblJournalHist.uidYearID = @SQuidYearID) AND (((tblJournalEntHist.intGLNumber + '/' + Cast(isnull(tblJournalEntHist.intDept,0) as nvarchar(50))) IN (SELECT Value FROM [fnSplitStringAsTable]((@SQAcct),(',')))))"
                 If _dteJournalDate <> Nothing And _dteJournalDate2 = Nothing Then
                     cmdH = cmdH & "AND (tblJournalHist.dteJournalDate <= @SQStart) "
                 End If
@@ -463,11 +466,11 @@ Public Class frmRptGeneralDpt
                     Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
                 End If
 
-                ' ToTable(True) keeps only distinct rows, which drops rows that are identical in
-                ' every column. The table is then cleared and refilled, so the report gets the
+                ' ToTable(False) keeps every row, including rows that are identical in every
+                ' column. The table is then cleared and refilled, so the report gets the
                 ' rows in account order.
                 dsGeneralDept1.Tables(0).DefaultView.Sort = "Account asc"
-                Dim table = dsGeneralDept1.Tables(0).DefaultView.ToTable(True)
+                Dim table = dsGeneralDept1.Tables(0).DefaultView.ToTable(False)
                 dsGeneralDept1.Tables(0).Clear()
                 dsGeneralDept1.Tables(0).Merge(table)
 
@@ -602,7 +605,11 @@ Public Class frmRptGeneralDpt
             ElseIf OptionsForm.optHistoryYear.Checked Then
                 strYearXX = "History"
             End If
-            frmRptJournal = New frmRptJournal(CInt(e.HyperLink), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYearXX, OptionsForm.nudExchange.Value, False)
+            If strYearXX = "History" Then
+                frmRptJournal = New frmRptJournal(CInt(e.HyperLink), OptionsForm.uidYearID, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYearXX, OptionsForm.nudExchange.Value, False)
+            Else
+                frmRptJournal = New frmRptJournal(CInt(e.HyperLink), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYearXX, OptionsForm.nudExchange.Value, False)
+            End If
         End If
 
         frmRptJournal.Show(Me)
