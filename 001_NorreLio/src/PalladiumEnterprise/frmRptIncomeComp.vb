@@ -15,6 +15,11 @@ Public Class frmRptIncomeComp
     Dim OptionsForm As frmRptIncomeCompSetup
     Dim aReport As arIncomeComp
     Dim aReportVar As arIncomeCompVar
+    ' Choices the shown report was built from, used by the drill-down links.
+    Dim blnLinkCurr1, blnLinkPrev1, blnLinkHist1, blnLinkCurr2, blnLinkPrev2, blnLinkHist2 As Boolean
+    Dim uidLinkYear1, uidLinkYear2 As Guid
+    Dim dteLinkStart1, dteLinkFinish1, dteLinkStart2, dteLinkFinish2 As Date
+    Dim decLinkExchange As Decimal
 
     ''' <summary>
     ''' BringToFront alone does not restore a minimized window, so the state is reset first.
@@ -514,6 +519,12 @@ Public Class frmRptIncomeComp
             End If
 
             Viewer1.LoadDocument(aReportVar)
+            blnLinkCurr1 = OptionsForm.optCurrentYear1.Checked : blnLinkPrev1 = OptionsForm.optPreviousYear1.Checked : blnLinkHist1 = OptionsForm.optHistoryYear1.Checked
+            blnLinkCurr2 = OptionsForm.optCurrentYear2.Checked : blnLinkPrev2 = OptionsForm.optPreviousYear2.Checked : blnLinkHist2 = OptionsForm.optHistoryYear2.Checked
+            uidLinkYear1 = OptionsForm.uidYearID1 : uidLinkYear2 = OptionsForm.uidYearID2
+            dteLinkStart1 = OptionsForm.dtpStart1.Value : dteLinkFinish1 = OptionsForm.dtpFinish1.Value
+            dteLinkStart2 = OptionsForm.dtpStart2.Value : dteLinkFinish2 = OptionsForm.dtpFinish2.Value
+            decLinkExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             ' Any failure, including an empty report, reopens the setup dialog. Cancelling it
@@ -574,19 +585,19 @@ Public Class frmRptIncomeComp
 
         Dim strPrevYear As String = ""
         If sReportAction(2) = "Per1" Then
-            If OptionsForm.optCurrentYear1.Checked Then
+            If blnLinkCurr1 Then
                 strPrevYear = "Current"
-            ElseIf OptionsForm.optPreviousYear1.Checked Then
+            ElseIf blnLinkPrev1 Then
                 strPrevYear = "Previous"
-            ElseIf OptionsForm.optHistoryYear1.Checked Then
+            ElseIf blnLinkHist1 Then
                 strPrevYear = "History"
             End If
         ElseIf sReportAction(2) = "Per2" Then
-            If OptionsForm.optCurrentYear2.Checked Then
+            If blnLinkCurr2 Then
                 strPrevYear = "Current"
-            ElseIf OptionsForm.optPreviousYear2.Checked Then
+            ElseIf blnLinkPrev2 Then
                 strPrevYear = "Previous"
-            ElseIf OptionsForm.optHistoryYear2.Checked Then
+            ElseIf blnLinkHist2 Then
                 strPrevYear = "History"
             End If
         End If
@@ -594,17 +605,17 @@ Public Class frmRptIncomeComp
         ' Archived years need the year ID, so they use the constructor that takes it.
         If strPrevYear = "History" Then
             If sReportAction(2) = "Per1" Then
-                Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), OptionsForm.uidYearID1, OptionsForm.dtpStart1.Value, OptionsForm.dtpFinish1.Value, strPrevYear, OptionsForm.nudExchange.Value)
+                Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), uidLinkYear1, dteLinkStart1, dteLinkFinish1, strPrevYear, decLinkExchange)
                 aForm.Show()
             Else
-                Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), OptionsForm.uidYearID2, OptionsForm.dtpStart2.Value, OptionsForm.dtpFinish2.Value, strPrevYear, OptionsForm.nudExchange.Value)
+                Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), uidLinkYear2, dteLinkStart2, dteLinkFinish2, strPrevYear, decLinkExchange)
                 aForm.Show()
             End If
         ElseIf sReportAction(2) = "Per1" Then
-            Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), OptionsForm.dtpStart1.Value, OptionsForm.dtpFinish1.Value, strPrevYear, OptionsForm.nudExchange.Value, False)
+            Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), dteLinkStart1, dteLinkFinish1, strPrevYear, decLinkExchange, False)
             aForm.Show()
         Else
-            Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), OptionsForm.dtpStart2.Value, OptionsForm.dtpFinish2.Value, strPrevYear, OptionsForm.nudExchange.Value, False)
+            Dim aForm As frmRptGLTransactions = New frmRptGLTransactions(sReportAction(0), sReportAction(1), dteLinkStart2, dteLinkFinish2, strPrevYear, decLinkExchange, False)
             aForm.Show()
         End If
     End Sub
