@@ -419,8 +419,8 @@ Public Class frmRptIncomeDept
             aReport.Department.Value = OptionsForm.lvwDepartment.SelectedItems(0).Text & " - " & OptionsForm.lvwDepartment.SelectedItems(0).SubItems(1).Text
             aReport.DecimalPlaces.Value = CStr(mSystemVariables.PL_CurrencyDecimal)
             aReport.Footer.Value = mSystemVariables.PL_ReportFooter
-            ' The currency label is set only when the selected code equals the home currency code.
-            If OptionsForm.cboCurrencyCodes.SelectedItem = mSystemVariables.PL_HomeCurrencyCode Then
+            ' The currency label is set only when the selected code differs from the home currency code.
+            If OptionsForm.cboCurrencyCodes.SelectedItem <> mSystemVariables.PL_HomeCurrencyCode Then
                 aReport.Currency.Value = String.Format("[{0} (ROE: {1})]", OptionsForm.cboCurrency.SelectedItem, OptionsForm.nudExchange.Value)
             End If
             Viewer1.LoadDocument(aReport)
