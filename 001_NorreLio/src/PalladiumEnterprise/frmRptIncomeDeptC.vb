@@ -482,7 +482,7 @@ Public Class frmRptIncomeDeptC
             aReport.Parameters("ShowOIAsGP").Values.Add(pv_ShowOIAsGP)
 
 
-            If OptionsForm.cboCurrencyCodes.SelectedItem = PL_HomeCurrencyCode Then
+            If OptionsForm.cboCurrencyCodes.SelectedItem <> PL_HomeCurrencyCode Then
                 Dim pv_Currency2 As New GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue
                 pv_Currency2.Value = String.Format("[{0} (ROE: {1})]", OptionsForm.cboCurrency.SelectedItem, OptionsForm.nudExchange.Value)
                 aReport.Parameters("Currency").Values.Add(pv_Currency2)
