@@ -308,6 +308,7 @@ Public Class frmRptIncomeMiniSetup
             Catch
             End Try
         End Try
+        If optHistoryYear.Checked = True Then RefreshForm()
     End Sub
 
     Private Sub cmdSelectAllRev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectAllRev.Click
