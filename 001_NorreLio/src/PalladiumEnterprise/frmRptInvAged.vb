@@ -14,6 +14,7 @@ Public Class frmRptInvAged
     Dim reportPageCount As Integer = 0
     Public aReportExport As arInvAgedSum
     Public aReportAllLocationExport As arInvAgedSumAllLocation
+    Private blnExportAllLocation As Boolean
     ''' <summary>
     ''' Only the report reference for the current location mode is cleared. The viewer is disposed
     ''' and a collection is forced. Any exception is ignored so the form still closes.
@@ -128,7 +129,7 @@ Public Class frmRptInvAged
 
             Dim dteAsAtDateToUse As Date = mSysVariables.dteCurrentYearEnds
             If OptionsForm.optCurrent.Checked Then
-                dteAsAtDateToUse = mSysVariables.dteCurrentYearEnds
+                dteAsAtDateToUse = mSysVariables.dteSessionDate
             Else
                 dteAsAtDateToUse = OptionsForm.dtpAsAt.Value
             End If
@@ -186,7 +187,7 @@ Public Class frmRptInvAged
             Next
 
             ' Nothing is left to show, so an empty result is turned into an exception. The catch
-            ' below swallows it, and the viewer keeps its previous document.
+            ' below reports it to the user, and the viewer keeps its previous document.
             If oSum.Tables(0).Rows.Count = 0 Then
                 Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
@@ -203,12 +204,12 @@ Public Class frmRptInvAged
                 aReportAllLocation.DsInvAgedSum1.Merge(oSum)
                 aReportAllLocation.CoName.Value = mSysVariables.PL_CurrentCompanyName
                 If OptionsForm.chkUseCalAge.Checked Then
-                    ' Calendar ageing names the three months before dtpAsAt. For example, an as-at
-                    ' date in March gives February, January and December, and the last bucket is
-                    ' "Older".
-                    aReportAllLocation.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, OptionsForm.dtpAsAt.Value), "MMMM")
-                    aReportAllLocation.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, OptionsForm.dtpAsAt.Value), "MMMM")
-                    aReportAllLocation.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, OptionsForm.dtpAsAt.Value), "MMMM")
+                    ' Calendar ageing names the three months before the as-at date used for the
+                    ' data. For example, an as-at date in March gives February, January and
+                    ' December, and the last bucket is "Older".
+                    aReportAllLocation.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, dteAsAtDateToUse), "MMMM")
+                    aReportAllLocation.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, dteAsAtDateToUse), "MMMM")
+                    aReportAllLocation.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, dteAsAtDateToUse), "MMMM")
                     aReportAllLocation.Period5Name.Value = "Older"
                 Else
                     ' Bucket labels come from the four limits. For example, P1=30, P2=60, P3=90
@@ -232,9 +233,9 @@ Public Class frmRptInvAged
                 aReport.DsInvAgedSum1.Merge(oSum)
                 aReport.CoName.Value = mSysVariables.PL_CurrentCompanyName
                 If OptionsForm.chkUseCalAge.Checked Then
-                    aReport.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, OptionsForm.dtpAsAt.Value), "MMMM")
-                    aReport.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, OptionsForm.dtpAsAt.Value), "MMMM")
-                    aReport.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, OptionsForm.dtpAsAt.Value), "MMMM")
+                    aReport.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, dteAsAtDateToUse), "MMMM")
+                    aReport.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, dteAsAtDateToUse), "MMMM")
+                    aReport.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, dteAsAtDateToUse), "MMMM")
                     aReport.Period5Name.Value = "Older"
                 Else
                     aReport.Period2Name.Value = CStr(P1 + 1) & " - " & CStr(P2)
@@ -255,7 +256,7 @@ Public Class frmRptInvAged
                 Viewer1.LoadDocument(aReport)
             End If
         Catch ex As Exception
-
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
 
@@ -269,7 +270,7 @@ Public Class frmRptInvAged
 
     Private Sub tsmEmail_Excel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmEmail_Excel.Click
         Dim fileNameToAttach = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optAll.Checked Then
+        If blnExportAllLocation Then
             ' Excel uses the export copy built with NoWrap and trimmed headers, not the viewer's
             ' document. It is Nothing until a report has been run.
             clExportReports.arSectionExportToExcel(fileNameToAttach, Me.aReportAllLocationExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -291,14 +292,16 @@ Public Class frmRptInvAged
         P2 = Convert.ToInt32(OptionsForm.nudP2.Value)
         P3 = Convert.ToInt32(OptionsForm.nudP3.Value)
         P4 = Convert.ToInt32(OptionsForm.nudP4.Value)
+        Dim dteLabelDate As Date = If(OptionsForm.optCurrent.Checked, mSysVariables.dteSessionDate, OptionsForm.dtpAsAt.Value)
+        blnExportAllLocation = OptionsForm.optAll.Checked
         If OptionsForm.optAll.Checked Then
             aReportAllLocationExport = New arInvAgedSumAllLocation
             aReportAllLocationExport.DsInvAgedSum1.Merge(dataSet)
             aReportAllLocationExport.CoName.Value = mSysVariables.PL_CurrentCompanyName
             If OptionsForm.chkUseCalAge.Checked Then
-                aReportAllLocationExport.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, OptionsForm.dtpAsAt.Value), "MMMM")
-                aReportAllLocationExport.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, OptionsForm.dtpAsAt.Value), "MMMM")
-                aReportAllLocationExport.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, OptionsForm.dtpAsAt.Value), "MMMM")
+                aReportAllLocationExport.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, dteLabelDate), "MMMM")
+                aReportAllLocationExport.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, dteLabelDate), "MMMM")
+                aReportAllLocationExport.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, dteLabelDate), "MMMM")
                 aReportAllLocationExport.Period5Name.Value = "Older"
             Else
                 aReportAllLocationExport.Period2Name.Value = CStr(P1 + 1) & " - " & CStr(P2)
@@ -338,9 +341,9 @@ Public Class frmRptInvAged
             aReportExport.DsInvAgedSum1.Merge(dataSet)
             aReportExport.CoName.Value = mSysVariables.PL_CurrentCompanyName
             If OptionsForm.chkUseCalAge.Checked Then
-                aReportExport.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, OptionsForm.dtpAsAt.Value), "MMMM")
-                aReportExport.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, OptionsForm.dtpAsAt.Value), "MMMM")
-                aReportExport.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, OptionsForm.dtpAsAt.Value), "MMMM")
+                aReportExport.Period2Name.Value = Format(DateAdd(DateInterval.Month, -1, dteLabelDate), "MMMM")
+                aReportExport.Period3Name.Value = Format(DateAdd(DateInterval.Month, -2, dteLabelDate), "MMMM")
+                aReportExport.Period4Name.Value = Format(DateAdd(DateInterval.Month, -3, dteLabelDate), "MMMM")
                 aReportExport.Period5Name.Value = "Older"
             Else
                 aReportExport.Period2Name.Value = CStr(P1 + 1) & " - " & CStr(P2)
@@ -410,7 +413,7 @@ Public Class frmRptInvAged
 
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmExport_Excel.Click
         Dim fileNameToAttach = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optAll.Checked Then
+        If blnExportAllLocation Then
             clExportReports.arSectionExportToExcel(fileNameToAttach, Me.aReportAllLocationExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(fileNameToAttach, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
