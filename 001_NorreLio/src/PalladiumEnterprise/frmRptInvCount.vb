@@ -252,7 +252,7 @@ Public Class frmRptInvCount
                 ' criteria string would be empty.
                 If strTempPartNumberCrit.Length > 0 Then
                     strTempPartNumberCrit = strTempPartNumberCrit.TrimEnd(",")
-                    Dim cmdInv = New SqlClient.SqlCommand("SELECT * FROM dbo.fnTblInvLocations(@SQLocationCriteria) tblInv WHERE strPartNumber IN (SELECT DISTINCT * FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))", cn)
+                    Dim cmdInv = New SqlClient.SqlCommand("SELECT * FROM dbo.fnTblInvLocations(@SQLocationCriteria) tblInv WHERE strPartNumber IN (SELECT DISTINCT Replace(Value,'@;@',',') FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))", cn)
                     cmdInv.Parameters.AddWithValue("@SQLocationCriteria", OptionsForm.cboLocation.Text)
                     cmdInv.Parameters.AddWithValue("@SQCriteria", strTempPartNumberCrit)
                     Dim daInv = New SqlClient.SqlDataAdapter(cmdInv)
@@ -270,12 +270,12 @@ Public Class frmRptInvCount
                     & "SELECT ISE.strSerialNumber, ISE.decQty, Z.strUnit, ISE.strPartNumber, ISE.bitDimensionExist, ISE.strDimension FROM tblInvSerialExt ISE " _
                     & "INNER JOIN (SELECT strPartNumber, strBuyUnit AS strUnit FROM tblInv INV " _
                     & "INNER JOIN tblInvSerialTypes IST ON INV.strInvSerialType = IST.strInvSerialType " _
-                    & "WHERE (INV.strPartNumber IN (SELECT DISTINCT * FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))) AND (INV.bitInvSerialType = 1) AND (IST.intType = @SQTypeSN)) Z " _
+                    & "WHERE (INV.strPartNumber IN (SELECT DISTINCT Replace(Value,'@;@',',') FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))) AND (INV.bitInvSerialType = 1) AND (IST.intType = @SQTypeSN)) Z " _
                     & "ON ISE.strPartNumber = Z.strPartNumber WHERE (ISE.strLocName = @SQLocName) AND (ISE.decQty > 0) " _
                     & "UNION ALL SELECT ILE.strLotNumber AS strSerialNumber, ILE.decQty, Z.strUnit, ILE.strPartNumber, 0 AS bitDimensionExist, '' AS strDimension FROM tblInvLotExt ILE " _
                     & "INNER JOIN (SELECT strPartNumber, strBuyUnit AS strUnit FROM tblInv INV " _
                     & "INNER JOIN tblInvSerialTypes IST ON INV.strInvSerialType = IST.strInvSerialType " _
-                    & "WHERE (INV.strPartNumber IN (SELECT DISTINCT * FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))) AND (INV.bitInvSerialType = 1) AND (IST.intType = @SQTypeLot)) Z " _
+                    & "WHERE (INV.strPartNumber IN (SELECT DISTINCT Replace(Value,'@;@',',') FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))) AND (INV.bitInvSerialType = 1) AND (IST.intType = @SQTypeLot)) Z " _
                     & "ON ILE.strPartNumber = Z.strPartNumber WHERE (ILE.strLocName = @SQLocName) AND (ILE.decQty > 0) " _
                     & "ORDER BY strSerialNumber", cn)
                     cmdSerial.Parameters.AddWithValue("@SQLocName", OptionsForm.cboLocation.Text)
@@ -344,8 +344,8 @@ Public Class frmRptInvCount
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim strSubj = String.Format("{0} - {1}", PL_CurrentCompanyName, Me.Text)
         ' Excel uses the export copy, which has no wrapping and keeps the header on the first page
-        ' only. The checkbox must still match the report type last run.
-        If OptionsForm.chkShowQty.Checked Then
+        ' only. Only the copy of the report type last run exists.
+        If Me.aReportQtyExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(strSubj, Me.aReportQtyExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strSubj, Me.aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -365,7 +365,7 @@ Public Class frmRptInvCount
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim strSubj = String.Format("{0} - {1}", PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.chkShowQty.Checked Then
+        If Me.aReportQtyExport IsNot Nothing Then
             clExportReports.arSectionExportToExcel(strSubj, Me.aReportQtyExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strSubj, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -398,6 +398,8 @@ Public Class frmRptInvCount
     Public Sub LoadReportToExport(ByVal dataSet As DataSet)
         ' Must be reset before Run, or the header would be hidden from the first page of a rerun.
         reportPageCount = 0
+        Me.aReportQtyExport = Nothing
+        Me.aReportExport = Nothing
         If OptionsForm.chkShowQty.Checked Then
             Me.aReportQtyExport = New arStockCountSheetsQty()
             Me.aReportQtyExport.DsStockCount1.Merge(dataSet)
