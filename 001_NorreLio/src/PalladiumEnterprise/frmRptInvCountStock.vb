@@ -187,7 +187,7 @@ Public Class frmRptInvCountStock
                     drNewDataRow.Item(7) = CType(drStockCount.Item(7), Decimal)
                     drNewDataRow.Item(8) = CType(drStockCount.Item(8), Decimal)
                     drNewDataRow.Item(9) = CStr(drStockCount.Item(9))
-                    drNewDataRow.Item(10) = String.Format(drStockCount.Item(10), "SHORT DATE")
+                    drNewDataRow.Item(10) = CDate(drStockCount.Item(10)).ToShortDateString()
                     drNewDataRow.Item(11) = CStr(drStockCount.Item(11))
                     drNewDataRow.Item(17) = CStr(drStockCount.Item(12))
                     ' get Journal ID from Tracking table
