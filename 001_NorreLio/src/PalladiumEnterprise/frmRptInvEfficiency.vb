@@ -279,10 +279,10 @@ Public Class frmRptInvEfficiency
                     drNew(3) = CDec(drSelect.Item(3))
                     drNew(4) = CDec(drSelect.Item(4))
 
-                    ' The day count is the same for every row. A start and finish on the same day
-                    ' give 0, which is raised to 1 so the rate below never divides by zero. A
-                    ' ten-day range gives 10.
-                    Dim interval As Integer = CInt(DateDiff(DateInterval.Day, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value))
+                    ' The day count is the same for every row and counts both end days, so a start
+                    ' and finish on the same day give 1. A count of 0 is raised to 1 so the rate
+                    ' below never divides by zero. A start on the 1st and finish on the 10th gives 10.
+                    Dim interval As Integer = CInt(DateDiff(DateInterval.Day, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value)) + 1
                     'Cannot have a zero in the formulas below which would divide by zero.
                     If interval = 0 Then interval = 1
                     ' Daily sales rate is Sales over the day count. For example, 50 units sold
