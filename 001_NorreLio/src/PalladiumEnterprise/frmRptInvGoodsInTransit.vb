@@ -237,9 +237,9 @@ Public Class frmRptInvGoodsInTransit
 
     Private Sub tsmEmail_Excel_Click(sender As Object, e As EventArgs) Handles tsmEmail_Excel.Click
         Dim aFilename As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        ' Excel takes the separate export copy, picked by the summary option, rather than the
-        ' on-screen document.
-        If OptionsForm.optSummary.Checked Then
+        ' Excel takes the separate export copy, picked by which copy was last built, rather than
+        ' the on-screen document.
+        If aReportDTExport Is Nothing Then
             clExportReports.arSectionExportToExcel(aFilename, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(aFilename, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -256,7 +256,7 @@ Public Class frmRptInvGoodsInTransit
 
     Private Sub tsmExport_Excel_Click(sender As Object, e As EventArgs) Handles tsmExport_Excel.Click
         Dim aFilename As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optSummary.Checked Then
+        If aReportDTExport Is Nothing Then
             clExportReports.arSectionExportToExcel(aFilename, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(aFilename, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -292,6 +292,10 @@ Public Class frmRptInvGoodsInTransit
         ' The counter must be reset before each Run, because RemovePageHeader uses it to tell the
         ' first page from the rest.
         reportPageCount = 0
+        If Not aReportExport Is Nothing Then aReportExport.Dispose()
+        If Not aReportDTExport Is Nothing Then aReportDTExport.Dispose()
+        aReportExport = Nothing
+        aReportDTExport = Nothing
         If OptionsForm.optSummary.Checked Then
             aReportExport = New arInvGoodsInTransit
             aReportExport.DsInvGoodsInTransit1.Merge(dataSet)
