@@ -24,6 +24,10 @@ Public Class frmRptInvLedgerLoc
     ''' </summary>
     Public aReportExport As arInvLedgerLocSum
     Public aReportDTExport As arInvLedgerLoc
+    ''' <summary>
+    ''' True when the report last loaded into the viewer is the summary.
+    ''' </summary>
+    Private lastLoadedSummary As Boolean = False
 
     ''' <summary>
     ''' Drops the report references and disposes the viewer. Errors are ignored so they cannot stop
@@ -430,6 +434,7 @@ Public Class frmRptInvLedgerLoc
                 aReport.FinishDate.Value = CStr(OptionsForm.dtpFinish.Value)
                 aReport.Location.Value = OptionsForm.cboLocation.Text
                 Viewer1.LoadDocument(aReport)
+                lastLoadedSummary = True
             Else
                 If (cn.State <> ConnectionState.Open) Then
                     cn.Open()
@@ -740,6 +745,7 @@ Public Class frmRptInvLedgerLoc
                 aReportDT.FinishDate.Value = CStr(OptionsForm.dtpFinish.Value)
                 aReportDT.Location.Value = OptionsForm.cboLocation.Text
                 Viewer1.LoadDocument(aReportDT)
+                lastLoadedSummary = False
             End If
         Catch ex As Exception
             ' The options dialog reopens after any failure. A retry runs inside this Catch, and
@@ -764,11 +770,11 @@ Public Class frmRptInvLedgerLoc
     End Sub
 
     ''' <summary>
-    ''' The summary option picks which export copy is sent, so it has to match the report last run.
+    ''' The report last loaded into the viewer picks which export copy is sent.
     ''' The PDF and Word items use the viewer's document instead.
     ''' </summary>
     Private Sub tsmEmail_Excel_Click(sender As Object, e As EventArgs) Handles tsmEmail_Excel.Click
-        If OptionsForm.optSummary.Checked = True Then
+        If lastLoadedSummary = True Then
             clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -784,7 +790,7 @@ Public Class frmRptInvLedgerLoc
     End Sub
 
     Private Sub tsmExport_Excel_Click(sender As Object, e As EventArgs) Handles tsmExport_Excel.Click
-        If OptionsForm.optSummary.Checked = True Then
+        If lastLoadedSummary = True Then
             clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
