@@ -9,6 +9,7 @@ Public Class frmRptInvNeg
     Private aReport As arInvNeg
     Private aReportDT As arInvNegDT
     Private reportPageCount As Integer = 0
+    Private exportIsSummary As Boolean = False
     Public aReportExport As arInvNeg
     Public aReportDTExport As arInvNegDT
     ''' <summary>
@@ -527,9 +528,8 @@ Public Class frmRptInvNeg
         Dim reportTitle As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
         ' Excel uses the word-wrapped export copy built in RefreshForm, while PDF and Word send
-        ' the viewer's document. optSummary must still match the report last built, or the copy
-        ' for the other layout is used.
-        If Me.OptionsForm.optSummary.Checked Then
+        ' the viewer's document. exportIsSummary records the layout of the copy last built.
+        If exportIsSummary Then
             arSectionExportToExcel(reportTitle, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             arSectionExportToExcel(reportTitle, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -549,7 +549,7 @@ Public Class frmRptInvNeg
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim reportTitle As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If Me.OptionsForm.optSummary.Checked Then
+        If exportIsSummary Then
             arSectionExportToExcel(reportTitle, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             arSectionExportToExcel(reportTitle, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -569,8 +569,8 @@ Public Class frmRptInvNeg
     ''' </summary>
     Public Sub LoadReportToExport(ByVal dataSet As DataSet)
         reportPageCount = 0
-        ' Which copy is built follows optSummary. The Excel handlers read the same option to
-        ' choose between aReportExport and aReportDTExport.
+        ' Which copy is built follows optSummary. The Excel handlers read exportIsSummary, set
+        ' after the copy is built, to choose between aReportExport and aReportDTExport.
         If Me.OptionsForm.optSummary.Checked Then
             aReportExport = New arInvNeg
             aReportExport.DsInvNeg1.Merge(dataSet)
@@ -612,6 +612,7 @@ Public Class frmRptInvNeg
             AddHandler aReportDTExport.PageStart, AddressOf RemovePageHeader
             aReportDTExport.Run()
         End If
+        exportIsSummary = Me.OptionsForm.optSummary.Checked
 
     End Sub
 
