@@ -472,15 +472,15 @@ Public Class frmRptInvOpenReq
     End Sub
 
     ''' <summary>
-    ''' Excel uses the export copy, without repeated headers or wrapped text, chosen by the same
-    ''' options as the displayed report.
+    ''' Excel uses the export copy, without repeated headers or wrapped text, chosen by which copy
+    ''' was last built for the displayed report.
     ''' </summary>
     Private Sub tsmEmail_Excel_Click(sender As System.Object, e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim strHeading As String = String.Format("{0} - {1}", _
                                                              mSysVariables.PL_CurrentCompanyName, _
                                                              Me.Text)
-        If OptionsForm.optIssueReq.Checked = True Then
-            If OptionsForm.optFilterByProfitCenter.Checked = False Then
+        If aReportExport Is Nothing Then
+            If aReport1Export IsNot Nothing Then
                 clExportReports.arSectionExportToExcel(strHeading, aReport1Export.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(strHeading, aReport2Export.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -506,8 +506,8 @@ Public Class frmRptInvOpenReq
         Dim strHeading As String = String.Format("{0} - {1}", _
                                                              mSysVariables.PL_CurrentCompanyName, _
                                                              Me.Text)
-        If OptionsForm.optIssueReq.Checked = True Then
-            If OptionsForm.optFilterByProfitCenter.Checked = False Then
+        If aReportExport Is Nothing Then
+            If aReport1Export IsNot Nothing Then
                 clExportReports.arSectionExportToExcel(strHeading, aReport1Export.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(strHeading, aReport2Export.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -532,6 +532,9 @@ Public Class frmRptInvOpenReq
 
         ' Reset so the count in RemovePageHeader starts at the first page of this run.
         reportPageCount = 0
+        aReportExport = Nothing
+        aReport1Export = Nothing
+        aReport2Export = Nothing
         If OptionsForm.optIssueReq.Checked = True Then
             If OptionsForm.optFilterByProfitCenter.Checked = False Then
                 aReport1Export = New arOpenReqIssue
