@@ -326,6 +326,7 @@ Public Class frmRptInvOpenReqSetup
             End If
 
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             lvwNames.EndUpdate()
             GoodToGo()
@@ -425,12 +426,11 @@ Public Class frmRptInvOpenReqSetup
     End Sub
 
     Private Sub dtpFinish_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFinish.ValueChanged
-        ' Only the dates are compared here. The selection is checked again on the next call to
-        ' GoodToGo.
+        ' Dates out of order disable OK. Otherwise GoodToGo also checks the selection.
         If dtpFinish.Value < dtpStart.Value Then
             OK_Button.Enabled = False
         Else
-            OK_Button.Enabled = True
+            GoodToGo()
         End If
     End Sub
 
@@ -462,6 +462,7 @@ Public Class frmRptInvOpenReqSetup
             pnlProfitCenter.Visible = False
             pnlMainGrid.Top = 240
         End If
+        If optFilterByItems.Checked = True Then RefreshFormOpenRequisitions()
     End Sub
 
     Private Sub btnOpen_Click(sender As Object, e As EventArgs) Handles btnOpen.Click
