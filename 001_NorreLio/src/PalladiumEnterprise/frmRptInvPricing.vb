@@ -21,6 +21,7 @@ Public Class frmRptInvPricing
     Try
       ' Drops the report reference before the viewer is disposed and a collection is forced.
       If aReport IsNot Nothing Then aReport = Nothing
+      If OptionsForm IsNot Nothing Then OptionsForm.Dispose()
       Viewer1.Dispose()
       GC.WaitForPendingFinalizers()
       GC.Collect()
@@ -58,6 +59,7 @@ Public Class frmRptInvPricing
       Me.OptionsForm = OptionsForm
       RefreshForm()
     Else
+      If OptionsForm IsNot Me.OptionsForm Then OptionsForm.Dispose()
       ' Cancel closes the window when no options are held or nothing is displayed. Or evaluates
       ' both sides, so Viewer1.Document is always read.
       If Me.OptionsForm Is Nothing = True Or Me.Viewer1.Document.Pages.Count = 0 Then
@@ -240,8 +242,6 @@ Public Class frmRptInvPricing
 
 
       End With
-      'clear object
-      OptionsForm = Nothing
 
       If PL_InvSortDescription = False Then
         ' This relies on every earlier fragment ending in a space, because ORDER BY is appended
