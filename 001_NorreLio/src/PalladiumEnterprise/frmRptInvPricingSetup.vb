@@ -257,9 +257,9 @@ Public Class frmRptInvPricingSetup
             Using dtrReader As SqlDataReader = com.ExecuteReader
                 With dtrReader
                     Do While .Read
-                        ' Column 0 fills Part and column 1 fills Description. A null value makes
-                        ' CStr throw, and the list stays partly filled.
-                        lvwItems.Items.Add(CStr(.Item(0))).SubItems.Add(CStr(.Item(1)))
+                        ' Column 0 fills Part and column 1 fills Description. A null description
+                        ' is shown as blank.
+                        lvwItems.Items.Add(CStr(.Item(0))).SubItems.Add(Convert.ToString(.Item(1)))
                     Loop
                     .Close()
                 End With
