@@ -35,6 +35,8 @@ Public Class frmRptInvQty
     Private aReportExport As arInvQtySum
     Private aReportDTExport As arInvQty
     Private aReportMRPSumExport As arInvQtyMRPSum
+    Private exportExplode As Boolean
+    Private exportDetail As Boolean
 
 #Region " Windows Form Designer generated code "
 
@@ -678,7 +680,7 @@ Public Class frmRptInvQty
                               & ",INV.decSumOnOrder " _
                               & ",INV.decSumAlloc " _
                               & ",SUM(INV.decMaxLevel - (INV.decSumOnHand - INV.decSumAlloc - INV.decSumManuf + INV.decSumOnOrder))  ToOrder" _
-                              & ",'' AS strVendName, ''" _
+                              & ",ISNULL(VEND.strVendName, '') AS strVendName, ISNULL(tblVendors.strVendDesc, '')" _
                               & ",INV.strCategory AS OrderbyCol " _
                               & ",INV.decSumManuf " _
                               & ",(INV .decMaxLevel) AS MaxLevel " _
@@ -687,6 +689,8 @@ Public Class frmRptInvQty
                               & ",Sum(INV.decMinimumOrderQuantity) AS MinimumOrderQuantity " _
                               & ",(INV.decMinimumLevel) AS MinimumLevel,dbo.GetTransferOrders(INV.strPartNumber,NULL,1) as TransferOrder,dbo.GetGoodsInTransit(INV.strPartNumber,NULL,1) as GoodsInTransit " _
                               & "FROM tblInv INV " _
+                              & "LEFT JOIN tblInvVend VEND ON VEND.strPartNumber = INV.strPartNumber AND VEND.bitPreferred = 1 " _
+                              & "LEFT JOIN tblVendors ON tblVendors.strVendName = VEND.strVendName " _
                               & "WHERE (intType = 1) AND Inv.bitOtherCmp = 0 AND"
                                 Else
                                     strSQL = "SELECT INV.strPartNumber " _
@@ -751,7 +755,7 @@ Public Class frmRptInvQty
                                 End If
                             ElseIf .optItems.Checked Then
                                 If OptionsForm.chkPreferredVendor.Checked Then
-                                    strSQL &= "GROUP BY INV.strPartNumber, INV.strDesc, INV.decSumOnHand, INV.intReorderQty, INV.decSumOnOrder, INV.decSumAlloc ,INV.decMaxLevel , INV.strCategory  , Inv.decMinimumLevel ,Inv.decMaxLevel, INV.decSumManuf "
+                                    strSQL &= "GROUP BY INV.strPartNumber, INV.strDesc, INV.decSumOnHand, INV.intReorderQty, INV.decSumOnOrder, INV.decSumAlloc ,INV.decMaxLevel , INV.strCategory  , Inv.decMinimumLevel ,Inv.decMaxLevel, INV.decSumManuf, ISNULL(VEND.strVendName, ''), ISNULL(tblVendors.strVendDesc, '') "
                                 Else
                                     strSQL &= "GROUP BY INV.strPartNumber, INV.strDesc, INV.decSumOnHand, INV.intReorderQty, INV.decSumOnOrder, INV.decSumAlloc ,INV.decMaxLevel , Inv.decMinimumLevel ,Inv.decMaxLevel, INV.decSumManuf "
                                 End If
@@ -1307,9 +1311,9 @@ Public Class frmRptInvQty
                     ' Now loop thru all the manufactured items and unique those
                     Dim DV As New DataView(Me.myExplodedDataSet.tblManufacturedItems)
                     ' ToTable(True, ...) keeps one row per distinct parent part. Every parent is
-                    ' walked, including sub-assemblies that also appear inside another parent's
-                    ' BOM. Their components are credited once from the sub-assembly itself and
-                    ' again through each parent that uses it.
+                    ' walked once, including sub-assemblies that also appear inside another
+                    ' parent's BOM; only this walk pushes a parent's own ToOrder down its BOM, and
+                    ' walks through other parents pass down just their own quantity.
                     Dim distinctTable As DataTable = DV.ToTable(True, "PartNumber")
                     For Each r As DataRow In distinctTable.Rows
                         Dim manufactured As Decimal = 0
@@ -1400,12 +1404,13 @@ Public Class frmRptInvQty
 
     ''' <summary>
     ''' Spreads a parent's quantity to order down its bill of materials. Each BOM line of PartNo is
-    ''' taken in ItemNumber order. The line's ToOrder plus the quantity passed down from the level
-    ''' above is scaled by QtyToUse / BOMQty. A component that is itself a parent recurses with that
-    ''' figure, and a leaf adds it to its tblComponents row. decManufatured is ByVal, so nothing
-    ''' comes back to the caller; the only result is the change to OnSO.
+    ''' taken in ItemNumber order. The line's ToOrder (at the top of a walk only) plus the quantity
+    ''' passed down from the level above is scaled by QtyToUse / BOMQty. A component that is itself
+    ''' a parent recurses with that figure, and a leaf adds it to its tblComponents row.
+    ''' decManufatured is ByVal, so nothing comes back to the caller; the only result is the change
+    ''' to OnSO.
     ''' </summary>
-    Private Sub CalculateManufactured(ByVal PartNo As String, ByVal decManufatured As Decimal)
+    Private Sub CalculateManufactured(ByVal PartNo As String, ByVal decManufatured As Decimal, Optional ByVal blnOwnToOrder As Boolean = True)
         ' Single quotes are doubled because the part number is placed inside a DataTable.Select
         ' filter literal, where a lone quote would break the expression.
         Dim rManufFiteredRows() As DataRow = myExplodedDataSet.tblManufacturedItems.Select("PartNumber = '" & Replace(PartNo, "'", "''") & "'", "ItemNumber ASC")
@@ -1414,16 +1419,16 @@ Public Class frmRptInvQty
             Counter += 1
             Dim QtyManuf As Decimal = 0
             ' Example: line ToOrder 8, nothing passed down, QtyToUse 3, BOMQty 2 gives 8 * (3 / 2)
-            ' = 12. Every line of a parent carries that parent's ToOrder, so a recursive call adds
-            ' the sub-assembly's own ToOrder to what arrives from above. A BOMQty of zero throws
+            ' = 12. Every line of a parent carries that parent's ToOrder; a recursive call leaves it
+            ' out, because the sub-assembly's own walk pushes it. A BOMQty of zero throws
             ' DivideByZeroException, which ends up in the Catch of RefreshForm.
-            QtyManuf = ((CType(rManufactured("ToOrder"), Decimal) + decManufatured) * (CType(rManufactured("QtyToUse"), Decimal) / CType(rManufactured("BOMQty"), Decimal)))
+            QtyManuf = ((If(blnOwnToOrder, CType(rManufactured("ToOrder"), Decimal), 0D) + decManufatured) * (CType(rManufactured("QtyToUse"), Decimal) / CType(rManufactured("BOMQty"), Decimal)))
             ' Whether the component has BOM lines of its own decides between recursing and
             ' updating a leaf. There is no guard against a bill of materials that leads back to a
             ' part already on the path; such a BOM recurses until the stack runs out.
             Dim rManufFiteredRows2() As DataRow = myExplodedDataSet.tblManufacturedItems.Select("PartNumber = '" & Replace(CStr(rManufactured("ItemNumber")), "'", "''") & "'", "ItemNumber ASC")
             If rManufFiteredRows2.Length > 0 Then
-                CalculateManufactured(CStr(rManufactured("ItemNumber")), QtyManuf)
+                CalculateManufactured(CStr(rManufactured("ItemNumber")), QtyManuf, False)
             Else
                 ' Only the first tblComponents row with this part number is updated, because the
                 ' GoTo skips the rest. A component left out of tblComponents by the report's
@@ -1453,13 +1458,13 @@ ContinueProcess:
     End Sub
 
     ''' <summary>
-    ''' Picks the export copy by the current OptionsForm flags, which must still match the layout
-    ''' last loaded. The copy for any other layout is stale or Nothing.
+    ''' Picks the export copy by the layout flags recorded when the export copy was last built.
+    ''' The copy for any other layout is stale or Nothing.
     ''' </summary>
     Private Sub tsmEmail_Excel_Click(sender As Object, e As EventArgs) Handles tsmEmail_Excel.Click
         Dim CoName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.chkExplode.Checked = False Then
-            If OptionsForm.optDetail.Checked Then
+        If exportExplode = False Then
+            If exportDetail Then
                 clExportReports.arSectionExportToExcel(CoName, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(CoName, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -1479,8 +1484,8 @@ ContinueProcess:
 
     Private Sub tsmExport_Excel_Click(sender As Object, e As EventArgs) Handles tsmExport_Excel.Click
         Dim CoName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.chkExplode.Checked = False Then
-            If OptionsForm.optDetail.Checked Then
+        If exportExplode = False Then
+            If exportDetail Then
                 clExportReports.arSectionExportToExcel(CoName, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(CoName, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -1590,6 +1595,8 @@ ContinueProcess:
             aReportMRPSumExport.Run()
 
         End If
+        exportExplode = OptionsForm.chkExplode.Checked
+        exportDetail = OptionsForm.optDetail.Checked
     End Sub
 
     ''' <summary>
