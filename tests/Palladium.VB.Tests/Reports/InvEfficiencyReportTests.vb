@@ -34,14 +34,14 @@ Namespace Reports
                 mSystemVariables.MainForm = main
                 Assert.Null(ReportSetupRun.ShowWithSetup(Of frmRptInvEfficiencySetup)(frm,
                     Sub(setup)
-                        setup.dtpStart.Value = #2/13/2026#
+                        setup.dtpStart.Value = #2/14/2026#
                         setup.optCategory.Checked = True
                         setup.lvwItems.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "HW").Selected = True
                     End Sub))
                 mSystemVariables.MainForm = Nothing
 
                 Dim row = ReportSetupRun.Field(Of arInvEfficiency)(frm, "aReport").DsInvEfficiency1.Tables("tblInvEfficiency").Rows.Cast(Of DataRow)().Single()
-                ' 150 sold over the 30 days from 13 February to 15 March: 5 a day.
+                ' 150 sold over the 30 days from 14 February to 15 March, both counted: 5 a day.
                 Assert.Equal({-30D, 5D, 4D, 20D}, {row("decOpenQty"), row("decDailySalesQty"), row("decReorderDays"), row("decDaysSalesInSock")}.Select(Function(v) CDec(v)).ToArray())
             End Using
         End Sub
