@@ -216,8 +216,9 @@ Partial Public Class frmBrowserAR
 
     ''' <summary>
     ''' What is due on the hire-purchase contract shown (cboHPContract) by the date chosen, worked
-    ''' out as the receipts do: the instalments fallen due (the last at its own amount once the
-    ''' plan has run out), less the payments besides the deposit, plus the interest charged.
+    ''' out as the receipts do: the instalments fallen due (the whole contract, the last at its own
+    ''' amount, once the plan has run out), less the payments besides the deposit, plus the
+    ''' interest charged.
     ''' </summary>
     Private Function HPGetAmountDue() As Decimal
         If paymentPlan Is Nothing Then Return 0D
@@ -228,7 +229,7 @@ Partial Public Class frmBrowserAR
         If intPeriods <= paymentPlan.intInstalmentPeriod Then
             decTotalDue = intPeriods * paymentPlan.decInstalmentAmount
         Else
-            decTotalDue = (intPeriods - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
+            decTotalDue = (paymentPlan.intInstalmentPeriod - 1) * paymentPlan.decInstalmentAmount + paymentPlan.decLastInstalmentAmount
         End If
         Dim dt As DataTable
         Dim blnOpened As Boolean = cn.State <> ConnectionState.Open
