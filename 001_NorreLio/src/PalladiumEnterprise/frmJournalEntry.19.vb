@@ -365,10 +365,10 @@ Partial Public Class frmJournalEntry
                 flxApprovers.Item(flxApprovers.Rows.Count - 1, "strNotification") = dt.Rows(i)("Notification")
                 ' Approvers whose preferred notification is None cannot be edited. They are
                 ' counted so the column can be hidden when none of them can be notified.
-                If dt.Rows(i)("Notification") = "None" Then
+                If dt.Rows(i)("Notification").ToString() = "None" Then
                     flxApprovers.Rows(flxApprovers.Rows.Count - 1).AllowEditing = False
                 End If
-                If dt.Rows(i)("Notification") <> "None" Then
+                If dt.Rows(i)("Notification").ToString() <> "None" Then
                     flxApprovers.Item(flxApprovers.Rows.Count - 1, "strSendNotification") = "Notify"
                 Else
                     flxApprovers.Rows(flxApprovers.Rows.Count - 1).AllowEditing = False
