@@ -37,7 +37,8 @@ Partial Public Class frmJournalEntry
                                                   " INNER JOIN tblGLApprovalsUserTracking ON tblApprovalsDocLimit.intApproverGroupId = tblGLApprovalsUserTracking.intGroupId AND tblApprovalsDocLimit.strUserName = tblGLApprovalsUserTracking.strUserName" +
                                                   " INNER JOIN tblJournalEntryDocApprovalPending ON tblGLApprovalsUserTracking.strOrdGLDocID = tblJournalEntryDocApprovalPending.strJENo" +
                                                   " WHERE tblGLApprovalsUserTracking.strOrdGLDocID = @SqlDocNumber AND tblApprovalsDocLimit.intApproverGroupId = @SqlGroupId AND tblGLApprovalsUserTracking.intApprovalStatus = 0 AND tblJournalEntryDocApprovalPending.bitPosted = 0)" +
-                                                  " AND intApproverGroupId = @SqlGroupId AND intApproverType = " & CStr(3), cn)
+                                                  " AND intApproverGroupId = @SqlGroupId AND intApproverType = " & CStr(3) +
+                                                  " AND EXISTS (SELECT 1 FROM tblGLApprovalsUserTracking AS t WHERE t.strOrdGLDocID = @SqlDocNumber AND t.intGroupId = @SqlGroupId AND t.strUserName = tblApprovalsDocLimit.strUserName AND t.intApprovalStatus = 0)", cn)
         SqlCmd1.Parameters.AddWithValue("@SqlDocNumber", strDocNumber)
         SqlCmd1.Parameters.AddWithValue("@SqlGroupId", intGroupId)
 
