@@ -184,7 +184,7 @@ Partial Public Class frmPayments
 
         ' This is set after the reload so the first loaded tender drives the account and
         ' reference.
-        cboPaidBy.SelectedIndex = 0
+        If cboPaidBy.Items.Count > 0 Then cboPaidBy.SelectedIndex = 0
         txtSourceDoc.Text = GetNextDocNumber(0)
 
         Dim dpiY As Int32
@@ -584,7 +584,7 @@ Partial Public Class frmPayments
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click, mnuFileNew.Click
         'Call Initialiser for form definitions
-        ClearForm(False)
+        If Not ClearForm(False) Then Exit Sub
         ' strTempGuid is not renewed, so attachments stay linked to the same key until the form
         ' closes.
         Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap(), My.Resources.PaperclipHot.ToBitmap())
