@@ -25,10 +25,6 @@ Partial Public Class frmPayments
 
         Dim intCurrentRow As Integer
 
-
-        nudWithholdTaxAmt.Value = 0
-        blnWTChanged = False
-
         ' Posted payments and forced clears skip the prompt. There is at most one prompt, on the
         ' first row whose columns 10 and 11 sum above zero; row 0 is the header.
         If (blnPosted = False) And (ForceClear = False) Then
@@ -44,6 +40,8 @@ Partial Public Class frmPayments
         End If
 
         blnRecordInProgress = False
+        nudWithholdTaxAmt.Value = 0
+        blnWTChanged = False
         nudBankAmount.Enabled = False
         nudBankAmount.Enabled = True
 
