@@ -2,11 +2,12 @@ Imports NorreLio.Palladium.Common
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptAssetClassSetup
+    Private mDefaultsApplied As Boolean
 
     Private Sub frmRptAssetClassSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The setup only runs while the sort option is still unchecked, so the dates and options
-        ' are set once.
-        If optSortNumber.Checked = False Then
+        ' The setup only runs on the first load, so the dates and options are set once.
+        If Not mDefaultsApplied Then
+            mDefaultsApplied = True
             dtpStart.Value = Settings.mSysVariables.dteSessionDate
             dtpStart.MaxDate = Settings.mSysVariables.dteCurrentYearEnds
             dtpFinish.Value = Settings.mSysVariables.dteSessionDate
