@@ -2,12 +2,14 @@ Imports System.Data.SqlClient
 
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptAssetDisposalsSetup
+    Private mDefaultsApplied As Boolean
 
     Private Sub frmRptAssetDisposalsSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' This block runs only when optSortNumber is still unchecked, so the defaults are applied
-        ' once and not over a prior choice.
-        If optSortNumber.Checked = False Then   'Value on optSortNumber to default to
+        ' This block runs only on the first load, so the defaults are applied once and not over
+        ' a prior choice.
+        If Not mDefaultsApplied Then
+            mDefaultsApplied = True
 
             dtpStart.Value = Palladium.Common.Settings.mSysVariables.dteSessionDate
             dtpStart.MaxDate = Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
