@@ -7,12 +7,13 @@ Namespace NorreLio.PalladiumEnterprise
 ''' which ones to include.
 ''' </summary>
 Public Class frmRptAssetPurchasesSetup
-
+    Private mDefaultsApplied As Boolean
 
     Private Sub frmRptAssetPurchasesSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Defaults are applied only while optSortNumber is still unchecked, since this block
-        ' itself checks it.
-        If optSortNumber.Checked = False Then
+        ' Defaults are applied only on the first load, so a reused form keeps its earlier
+        ' choices.
+        If Not mDefaultsApplied Then
+            mDefaultsApplied = True
             dtpStart.Value = mSysVariables.dteSessionDate
             dtpStart.MaxDate = mSysVariables.dteCurrentYearEnds
 
