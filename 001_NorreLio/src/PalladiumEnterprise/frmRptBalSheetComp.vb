@@ -207,9 +207,9 @@ Public Class frmRptBalSheetComp
                 cmdPLAcct2.CommandTimeout = PL_ReportTimeout
                 ' SUM without ISNULL yields NULL when no account falls in the range. CDec then
                 ' throws on DBNull, and the Catch abandons the report.
-                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdClosingEarnings.CommandTimeout = PL_ReportTimeout
-                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdOpeningEarnings.CommandTimeout = PL_ReportTimeout
                 strCEarningsGLNumber1 = CStr(cmdSQL.ExecuteScalar)
 
@@ -249,9 +249,9 @@ Public Class frmRptBalSheetComp
                 cmdPLAcct1.CommandTimeout = PL_ReportTimeout
                 Dim cmdPLAcct2 As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(tblJournalEntLY.decAmount),0) FROM tblJournalEntLY INNER JOIN tblJournalLY ON tblJournalEntLY.lngJourID = tblJournalLY.lngJourID WHERE (tblJournalLY.dteJournalDate <= @SQAsAtDate) AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdPLAcct2.CommandTimeout = PL_ReportTimeout
-                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdClosingEarnings.CommandTimeout = PL_ReportTimeout
-                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdOpeningEarnings.CommandTimeout = PL_ReportTimeout
                 strCEarningsGLNumber1 = CStr(cmdSQL.ExecuteScalar)
 
@@ -287,9 +287,9 @@ Public Class frmRptBalSheetComp
                 cmdPLAcct1.CommandTimeout = PL_ReportTimeout
                 Dim cmdPLAcct2 As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(tblJournalEntHist.decAmount),0) FROM tblJournalEntHist INNER JOIN tblJournalHist ON tblJournalEntHist.lngJourID = tblJournalHist.lngJourID AND tblJournalEntHist.uidYearID = tblJournalHist.uidYearID WHERE (tblJournalHist.dteJournalDate <= @SQAsAtDate) AND (tblJournalEntHist.uidYearID = @SQuidYearID) AND SUBSTRING(tblJournalEntHist.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEntHist.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdPLAcct2.CommandTimeout = PL_ReportTimeout
-                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdClosingEarnings.CommandTimeout = PL_ReportTimeout
-                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdOpeningEarnings.CommandTimeout = PL_ReportTimeout
                 cmdSQL.Parameters.AddWithValue("@SQuidYearID", OptionsForm.uidYearID1)
                 strCEarningsGLNumber1 = CStr(cmdSQL.ExecuteScalar)
@@ -336,9 +336,9 @@ Public Class frmRptBalSheetComp
                 cmdPLAcct1.CommandTimeout = PL_ReportTimeout
                 Dim cmdPLAcct2 As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(tblJournalEnt.decAmount),0) FROM tblJournalEnt INNER JOIN tblJournal ON tblJournalEnt.lngJourID = tblJournal.lngJourID WHERE (tblJournal.dteJournalDate <= @SQAsAtDate) AND SUBSTRING(tblJournalEnt.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEnt.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdPLAcct2.CommandTimeout = PL_ReportTimeout
-                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdClosingEarnings.CommandTimeout = PL_ReportTimeout
-                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdOpeningEarnings.CommandTimeout = PL_ReportTimeout
                 strCEarningsGLNumber2 = CStr(cmdSQL.ExecuteScalar)
 
@@ -372,9 +372,9 @@ Public Class frmRptBalSheetComp
                 cmdPLAcct1.CommandTimeout = PL_ReportTimeout
                 Dim cmdPLAcct2 As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(tblJournalEntLY.decAmount),0) FROM tblJournalEntLY INNER JOIN tblJournalLY ON tblJournalEntLY.lngJourID = tblJournalLY.lngJourID WHERE (tblJournalLY.dteJournalDate <= @SQAsAtDate) AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEntLY.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdPLAcct2.CommandTimeout = PL_ReportTimeout
-                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdClosingEarnings.CommandTimeout = PL_ReportTimeout
-                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdOpeningEarnings.CommandTimeout = PL_ReportTimeout
                 strCEarningsGLNumber2 = CStr(cmdSQL.ExecuteScalar)
 
@@ -409,9 +409,9 @@ Public Class frmRptBalSheetComp
                 cmdPLAcct1.CommandTimeout = PL_ReportTimeout
                 Dim cmdPLAcct2 As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(tblJournalEntHist.decAmount),0) FROM tblJournalEntHist INNER JOIN tblJournalHist ON tblJournalEntHist.lngJourID = tblJournalHist.lngJourID AND tblJournalEntHist.uidYearID = tblJournalHist.uidYearID WHERE (tblJournalHist.dteJournalDate <= @SQAsAtDate) AND (tblJournalEntHist.uidYearID = @SQuidYearID) AND SUBSTRING(tblJournalEntHist.intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(tblJournalEntHist.intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdPLAcct2.CommandTimeout = PL_ReportTimeout
-                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdClosingEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdClosingEarnings.CommandTimeout = PL_ReportTimeout
-                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
+                Dim cmdOpeningEarnings As SqlCommand = New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsHist WHERE uidYearID = @SQuidYearID AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
                 cmdOpeningEarnings.CommandTimeout = PL_ReportTimeout
                 cmdSQL.Parameters.AddWithValue("@SQuidYearID", OptionsForm.uidYearID2)
                 strCEarningsGLNumber2 = CStr(cmdSQL.ExecuteScalar)
