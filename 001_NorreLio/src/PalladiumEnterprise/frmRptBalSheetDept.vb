@@ -663,10 +663,10 @@ Public Class frmRptBalSheetDept
                         ' the query returns no rows at all, that account keeps its opening
                         ' balance.
                         For Each drImport As DataRow In ds1.tblBalSheet.Rows
-                            If CStr(drImport(0)) = strGLNumber Then
-                                drImport(6) = CDec(drImport(6)) + decAmount
-                            ElseIf CStr(drImport(0)) = strREAcctNumber Then
+                            If CStr(drImport(0)) = strREAcctNumber Then
                                 drImport(6) = decRetainedEarnings
+                            ElseIf CStr(drImport(0)) = strGLNumber Then
+                                drImport(6) = CDec(drImport(6)) + decAmount
                             End If
                         Next
                     End While
@@ -728,10 +728,10 @@ Public Class frmRptBalSheetDept
                         ' figure into column 4 and sets the linked earnings account to
                         ' decDeptRetainedEarnings.
                         For Each drImport As DataRow In ds1.tblBalSheet.Rows
-                            If CStr(drImport(0)) = strDeptGLNumber Then
-                                drImport(4) = CDec(drImport(4)) + decDeptAmount
-                            ElseIf CStr(drImport(0)) = strREAcctNumber Then
+                            If CStr(drImport(0)) = strREAcctNumber Then
                                 drImport(4) = decDeptRetainedEarnings
+                            ElseIf CStr(drImport(0)) = strDeptGLNumber Then
+                                drImport(4) = CDec(drImport(4)) + decDeptAmount
                             End If
                         Next
                     End While
