@@ -172,7 +172,7 @@ Public Class frmRptCenterIncomeSetup
                         sqlCmd.CommandText = "SELECT DISTINCT strLvl2 FROM tblCenters " & _
                         "WHERE (strLvl1 = @SQLevel1) AND " & _
                         "(strLvl2 IS NOT NULL) AND " & _
-                        "(strLvl2 NOT IN (SELECT strLvl2 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND bitInactive = 1)) " & _
+                        "(strLvl2 NOT IN (SELECT strLvl2 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND bitInactive = 1 AND strLvl2 IS NOT NULL)) " & _
                         "ORDER BY strLvl2"
 
                     Else
@@ -190,7 +190,7 @@ Public Class frmRptCenterIncomeSetup
                         sqlCmd.CommandText = "SELECT DISTINCT strLvl2 FROM tblCentersLY " & _
                         "WHERE (strLvl1 = @SQLevel1) AND " & _
                         "(strLvl2 IS NOT NULL) AND " & _
-                        "(strLvl2 NOT IN (SELECT strLvl2 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND bitInactive = 1)) " & _
+                        "(strLvl2 NOT IN (SELECT strLvl2 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND bitInactive = 1 AND strLvl2 IS NOT NULL)) " & _
                         "ORDER BY strLvl2"
 
                     Else
@@ -215,7 +215,7 @@ Public Class frmRptCenterIncomeSetup
                         sqlCmd.CommandText = "SELECT DISTINCT strLvl3 FROM tblCenters " & _
                         "WHERE (strLvl1 = @SQLevel1) AND (strLvl2 = @SQLevel2) AND " & _
                         "(strLvl3 IS NOT NULL) AND " & _
-                        "(strLvl3 NOT IN (SELECT strLvl3 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND bitInactive = 1)) " & _
+                        "(strLvl3 NOT IN (SELECT strLvl3 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND bitInactive = 1 AND strLvl3 IS NOT NULL)) " & _
                         "ORDER BY strLvl3"
 
                     Else
@@ -234,7 +234,7 @@ Public Class frmRptCenterIncomeSetup
                         sqlCmd.CommandText = "SELECT DISTINCT strLvl3 FROM tblCentersLY " & _
                         "WHERE (strLvl1 = @SQLevel1) AND (strLvl2 = @SQLevel2) AND " & _
                         "(strLvl3 IS NOT NULL) AND " & _
-                        "(strLvl3 NOT IN (SELECT strLvl3 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND bitInactive = 1)) " & _
+                        "(strLvl3 NOT IN (SELECT strLvl3 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND bitInactive = 1 AND strLvl3 IS NOT NULL)) " & _
                         "ORDER BY strLvl3"
 
                     Else
@@ -262,7 +262,7 @@ Public Class frmRptCenterIncomeSetup
                         "WHERE (strLvl1 = @SQLevel1) AND (strLvl2 = @SQLevel2) AND " & _
                         "(strLvl3 = @SQLevel3) AND " & _
                         "(strLvl4 IS NOT NULL) AND " & _
-                        "(strLvl4 NOT IN (SELECT strLvl4 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND bitInactive = 1)) " & _
+                        "(strLvl4 NOT IN (SELECT strLvl4 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND bitInactive = 1 AND strLvl4 IS NOT NULL)) " & _
                         "ORDER BY strLvl4"
 
                     Else
@@ -283,7 +283,7 @@ Public Class frmRptCenterIncomeSetup
                         "WHERE (strLvl1 = @SQLevel1) AND (strLvl2 = @SQLevel2) AND " & _
                         "(strLvl3 = @SQLevel3) AND " & _
                         "(strLvl4 IS NOT NULL) AND " & _
-                        "(strLvl4 NOT IN (SELECT strLvl4 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND bitInactive = 1)) " & _
+                        "(strLvl4 NOT IN (SELECT strLvl4 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND bitInactive = 1 AND strLvl4 IS NOT NULL)) " & _
                         "ORDER BY strLvl4"
 
                     Else
@@ -312,7 +312,7 @@ Public Class frmRptCenterIncomeSetup
                         "WHERE (strLvl1 = @SQLevel1) AND (strLvl2 = @SQLevel2) AND " & _
                         "(strLvl3 = @SQLevel3) AND (strLvl4 = @SQLevel4) AND " & _
                         "(strLvl5 IS NOT NULL) AND " & _
-                        "(strLvl5 NOT IN (SELECT strLvl5 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND strLvl4 = @SQLevel4 AND bitInactive = 1)) " & _
+                        "(strLvl5 NOT IN (SELECT strLvl5 FROM tblCenters WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND strLvl4 = @SQLevel4 AND bitInactive = 1 AND strLvl5 IS NOT NULL)) " & _
                         "ORDER BY strLvl5"
 
                     Else
@@ -333,7 +333,7 @@ Public Class frmRptCenterIncomeSetup
                         "WHERE (strLvl1 = @SQLevel1) AND (strLvl2 = @SQLevel2) AND " & _
                         "(strLvl3 = @SQLevel3) AND (strLvl4 = @SQLevel4) AND " & _
                         "(strLvl5 IS NOT NULL) AND " & _
-                        "(strLvl5 NOT IN (SELECT strLvl5 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND strLvl4 = @SQLevel4 AND bitInactive = 1)) " & _
+                        "(strLvl5 NOT IN (SELECT strLvl5 FROM tblCentersLY WHERE strLvl1 = @SQLevel1 AND strLvl2 = @SQLevel2 AND strLvl3 = @SQLevel3 AND strLvl4 = @SQLevel4 AND bitInactive = 1 AND strLvl5 IS NOT NULL)) " & _
                         "ORDER BY strLvl5"
 
                     Else
