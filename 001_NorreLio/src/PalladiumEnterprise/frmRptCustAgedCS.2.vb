@@ -732,8 +732,8 @@ Partial Public Class frmRptCustAgedCS
                 End If
 
             ElseIf OptionsForm.optFilterByDept.Checked = True Then
-                ' Department mode adds no security clause, so with all departments listed nothing
-                ' is added between WHERE and the open-item rules.
+                ' With all departments listed the category security clause is added, as in the other
+                ' modes; @SQUserName is added once, in the first part.
                 If OptionsForm.optNetValue.Checked = True Then
                     SQLTransSelected &= "SELECT " & _
                                     "MASTERTABLE.strCustName, " & _
@@ -773,6 +773,12 @@ Partial Public Class frmRptCustAgedCS
                         SQLTransSelected = Mid(SQLTransSelected, 1, Len(SQLTransSelected) - 4)
                         SQLTransSelected &= ") AND"
                     End With
+                ElseIf mSystemVariables.MainForm.blnBPToolsMode = False Then
+                    SQLTransSelected &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec" & _
+                        " ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec" & _
+                        " WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR (ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec" & _
+                        " WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
+                    SQLcmdTrans.Parameters.AddWithValue("@SQUserName", mSystemVariables.PL_oCurrentUser.UserName)
                 End If
 
                 ' These are the same open-item rules as the other filters.
@@ -818,6 +824,11 @@ Partial Public Class frmRptCustAgedCS
                             SQLTransSelected = Mid(SQLTransSelected, 1, Len(SQLTransSelected) - 4)
                             SQLTransSelected &= ") AND"
                         End With
+                    ElseIf mSystemVariables.MainForm.blnBPToolsMode = False Then
+                        SQLTransSelected &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec" & _
+                            " ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec" & _
+                            " WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR (ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec" & _
+                            " WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
                     End If
                     ' These are the same uninvoiced-order conditions as the other filters.
                     SQLTransSelected &= " (tblCustTransDT.bitReversed = 0)" & _
@@ -863,6 +874,11 @@ Partial Public Class frmRptCustAgedCS
                             SQLTransSelected = Mid(SQLTransSelected, 1, Len(SQLTransSelected) - 4)
                             SQLTransSelected &= ") AND"
                         End With
+                    ElseIf mSystemVariables.MainForm.blnBPToolsMode = False Then
+                        SQLTransSelected &= " strCustCategory IN (SELECT tblCustomerCat.strCustCategory FROM tblCustomerCat LEFT JOIN tblCustomerCatSec" & _
+                            " ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec" & _
+                            " WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR (ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec" & _
+                            " WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName)) AND"
                     End If
                     ' These are the same uninvoiced-order conditions.
                     SQLTransSelected &= " (tblCustTransDT.bitReversed = 0)" & _
