@@ -167,7 +167,7 @@ Partial Public Class frmRptCustAgedCS
                     strOpSearch &=
                         " GROUP BY MASTERTABLE.strCustName "
                     strOpSearch &=
-                         " UNION "
+                         " UNION ALL "
                     strOpSearch &=
                         "SELECT MASTERTABLE.strCustName, SUM(tblCustTransDT.decAmount) AS decAmount " &
                         "FROM tblCustTrans AS MASTERTABLE INNER JOIN tblCustTransDT " &
@@ -211,7 +211,7 @@ Partial Public Class frmRptCustAgedCS
                     strOpSearch &= " GROUP BY MASTERTABLE.strCustName "
 
                     strOpSearch &=
-                    " UNION "
+                    " UNION ALL "
 
                     ' Open orders contribute their document total. There are no detail lines to
                     ' sum, so this part has no GROUP BY and the outer query adds it to the
@@ -255,7 +255,7 @@ Partial Public Class frmRptCustAgedCS
                     ' Row-level mode: the first part was already appended before the shared
                     ' conditions, so this branch starts directly with the UNION of the remaining
                     ' two parts.
-                    strOpSearch &= " UNION "
+                    strOpSearch &= " UNION ALL "
                     strOpSearch &=
                     "SELECT MASTERTABLE.strCustName, tblCustTransDT.decAmount " &
                     "FROM tblCustTrans AS MASTERTABLE INNER JOIN tblCustTransDT " &
@@ -294,7 +294,7 @@ Partial Public Class frmRptCustAgedCS
 
 
                     strOpSearch &=
-                        " UNION "
+                        " UNION ALL "
 
                     ' Open orders with no transaction, counted at decTotal. Their rows sit
                     ' alongside the single lines above and are summed with them by the outer GROUP
@@ -397,7 +397,7 @@ Partial Public Class frmRptCustAgedCS
                     " GROUP BY MASTERTABLE.strCustName "
 
                     strOpSearch &=
-                    " UNION "
+                    " UNION ALL "
 
                     strOpSearch &=
                         "SELECT MASTERTABLE.strCustName, SUM(tblCustTransDT.decAmount) AS decAmount " &
@@ -436,7 +436,7 @@ Partial Public Class frmRptCustAgedCS
                     " GROUP BY MASTERTABLE.strCustName "
 
                     strOpSearch &=
-                    " UNION "
+                    " UNION ALL "
 
                     ' Open orders are matched on the customer's category through the join to
                     ' tblCustomers; the order document itself carries no category here.
@@ -476,7 +476,7 @@ Partial Public Class frmRptCustAgedCS
 
                     ' Row-level branch: the UNION is added here because the first part was built
                     ' by the shared code above.
-                    strOpSearch &= " UNION "
+                    strOpSearch &= " UNION ALL "
 
                     strOpSearch &=
                     "SELECT MASTERTABLE.strCustName, tblCustTransDT.decAmount " &
@@ -512,7 +512,7 @@ Partial Public Class frmRptCustAgedCS
                              "GROUP BY tblCustTransDT.lngCustTrID HAVING SUM(tblCustTransDT.decAmount) = 0 AND SUM(tblCustTransDT.decAmountF) = 0))"
 
                     strOpSearch &=
-                    " UNION "
+                    " UNION ALL "
 
                     strOpSearch &=
                     " SELECT MASTERTABLE.strCustName, MASTERTABLE.decTotal AS decAmount " &
@@ -618,7 +618,7 @@ Partial Public Class frmRptCustAgedCS
                 If OptionsForm.optNetValue.Checked = True Then
                     strOpSearch &= " GROUP BY MASTERTABLE.strCustName "
 
-                    strOpSearch &= " UNION "
+                    strOpSearch &= " UNION ALL "
 
                     strOpSearch &=
                         "SELECT MASTERTABLE.strCustName, SUM(tblCustTransDT.decAmount) AS decAmount " &
@@ -660,7 +660,7 @@ Partial Public Class frmRptCustAgedCS
 
                     strOpSearch &= " GROUP BY MASTERTABLE.strCustName "
 
-                    strOpSearch &= " UNION "
+                    strOpSearch &= " UNION ALL "
 
                     ' Open orders joined to tblCustomerSales through the customer, so the same
                     ' salesperson test applies to them.
@@ -697,7 +697,7 @@ Partial Public Class frmRptCustAgedCS
                 Else
                     ' Row-level salesperson branch: the remaining two parts are appended to the
                     ' first one built above.
-                    strOpSearch &= " UNION "
+                    strOpSearch &= " UNION ALL "
 
                     strOpSearch &=
                     "SELECT MASTERTABLE.strCustName, tblCustTransDT.decAmount " &
@@ -738,7 +738,7 @@ Partial Public Class frmRptCustAgedCS
                                "GROUP BY tblCustTransDT.lngCustTrID HAVING SUM(tblCustTransDT.decAmount) = 0 AND SUM(tblCustTransDT.decAmountF) = 0))"
 
                     strOpSearch &=
-                        " UNION "
+                        " UNION ALL "
 
                     strOpSearch &=
                         " SELECT MASTERTABLE.strCustName, MASTERTABLE.decTotal AS decAmount " &
@@ -836,7 +836,7 @@ Partial Public Class frmRptCustAgedCS
                       " GROUP BY MASTERTABLE.strCustName "
 
                     strOpSearch &=
-                        " UNION "
+                        " UNION ALL "
 
                     strOpSearch &=
                         "SELECT MASTERTABLE.strCustName, SUM(tblCustTransDT.decAmount) AS decAmount " &
@@ -875,7 +875,7 @@ Partial Public Class frmRptCustAgedCS
                       " GROUP BY MASTERTABLE.strCustName "
 
                     strOpSearch &=
-                      " UNION "
+                      " UNION ALL "
 
                     ' Open orders are tested against the customer's department through
                     ' tblCustomers.
@@ -909,7 +909,7 @@ Partial Public Class frmRptCustAgedCS
                 Else
                     ' Row-level department branch: the remaining two parts follow the first part
                     ' built above.
-                    strOpSearch &= " UNION "
+                    strOpSearch &= " UNION ALL "
 
                     strOpSearch &=
                         "SELECT MASTERTABLE.strCustName, tblCustTransDT.decAmount " &
@@ -945,7 +945,7 @@ Partial Public Class frmRptCustAgedCS
                              "GROUP BY tblCustTransDT.lngCustTrID HAVING SUM(tblCustTransDT.decAmount) = 0 AND SUM(tblCustTransDT.decAmountF) = 0))"
 
                     strOpSearch &=
-                        " UNION "
+                        " UNION ALL "
 
                     strOpSearch &=
                         " SELECT MASTERTABLE.strCustName, MASTERTABLE.decTotal AS decAmount " &
