@@ -8,6 +8,7 @@ Public Class frmRptCustAgedCSSetup
     Private intPeriodDiff As Integer = 30
     Private blnAllowReceiptOnSalesOrder As Boolean = False
     Private blnIsToolTipShown As Boolean = False
+    Private blnPeriodsLoaded As Boolean = False
     ''' <summary>
     ''' True while Load sets up the controls. Checking options there fires handlers that call
     ''' RefreshForm, and this flag makes them return at once, so the list is loaded only once, after
@@ -237,7 +238,8 @@ Public Class frmRptCustAgedCSSetup
                 End Using
             End If
             ' These defaults apply when tblCoOpts has no row; with several rows the last one wins.
-            ' Every refresh reloads the periods, replacing any the user changed.
+            ' The stored periods are applied on the first refresh only, so periods the user changed
+            ' are kept.
             Period1 = "30"
             Period2 = "60"
             Period3 = "90"
@@ -254,9 +256,12 @@ Public Class frmRptCustAgedCSSetup
             ' the next period up. From 0/0/0, setting 30 pushes period 2 to 60 and then period 3
             ' to 90 before they are assigned. A stored value above 365 throws and is reported by
             ' the Catch.
-            nudPeriod1.Value = Period1
-            nudPeriod2.Value = Period2
-            nudPeriod3.Value = Period3
+            If Not blnPeriodsLoaded Then
+                nudPeriod1.Value = Period1
+                nudPeriod2.Value = Period2
+                nudPeriod3.Value = Period3
+                blnPeriodsLoaded = True
+            End If
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
         Finally
