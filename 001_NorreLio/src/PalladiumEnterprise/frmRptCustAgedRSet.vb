@@ -447,7 +447,7 @@ Public Class frmRptCustAgedRSet
     ''' </summary>
     Private Sub nudPeriod1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod1.ValueChanged
         If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then
-            nudPeriod2.Value = CInt(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(CInt(nudPeriod1.Value) + intPeriodDiff, CInt(nudPeriod2.Maximum))
         End If
         ' Writing the date back raises dtpPeriod1_ValueChanged, which works out the same day
         ' count, so the two controls stay in step.
@@ -460,16 +460,16 @@ Public Class frmRptCustAgedRSet
     ''' </summary>
     Private Sub nudPeriod2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod2.ValueChanged
         If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then
-            nudPeriod2.Value = CInt(nudPeriod1.Value) + intPeriodDiff
+            nudPeriod2.Value = Math.Min(CInt(nudPeriod1.Value) + intPeriodDiff, CInt(nudPeriod2.Maximum))
         ElseIf CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then
-            nudPeriod3.Value = CInt(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(CInt(nudPeriod2.Value) + intPeriodDiff, CInt(nudPeriod3.Maximum))
         End If
         dtpPeriod2.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod2.Value) * -1), dtpAsAt.Value)
     End Sub
 
     Private Sub nudPeriod3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod3.ValueChanged
         If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then
-            nudPeriod3.Value = CInt(nudPeriod2.Value) + intPeriodDiff
+            nudPeriod3.Value = Math.Min(CInt(nudPeriod2.Value) + intPeriodDiff, CInt(nudPeriod3.Maximum))
         End If
         dtpPeriod3.Value = DateAdd(DateInterval.Day, (CInt(nudPeriod3.Value) * -1), dtpAsAt.Value)
     End Sub
