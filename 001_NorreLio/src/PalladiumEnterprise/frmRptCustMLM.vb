@@ -324,7 +324,7 @@ Public Class frmRptCustMLM
                     ' Get the customer email address.
 20202:
                     Dim strEMail As String
-                    strEMail = Data.tblCustomers.Rows(0).Item("strEmailStat")
+                    strEMail = Data.tblCustomers.Rows(0).Item("strEmailStat").ToString
 
                     ' A customer with no statement email address gets a printed copy instead.
                     If Len(strEMail) = 0 Then
@@ -375,7 +375,7 @@ NEXT_CUSTOMER:
             Values.Close()
             'Close the form if the purpose of running the report wasn't to preview the result.  
             '09-May-2019.
-            If OptionsForm.optPrint.Checked Or OptionsForm.optPDF.Checked Or OptionsForm.optEmail.Checked Then
+            If OptionsForm.optPrint.Checked Or OptionsForm.optPDF.Checked Or OptionsForm.optEmail.Checked Or OptionsForm.optCustDelMethod.Checked Then
                 Me.Close()
             End If
         End Try
