@@ -214,11 +214,11 @@ Public Class frmRptCustSales
                     If .optAll.Checked = False AndAlso (Not .lvwNames.Items.Count = .lvwNames.SelectedItems.Count _
                         Or .lvwNames.Items.Count = 1) Then 'Selected Leads
                         'Only show the selected Customers
-                        SalesSQL &= " AND (tblInvoiceDoc.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ',')))"
+                        SalesSQL &= " AND (tblInvoiceDoc.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ',')))"
                         'Create a list
                         Dim lstCustomers As New List(Of String)
                         For Each lstItem As ListViewItem In .lvwNames.SelectedItems
-                            lstCustomers.Add(lstItem.Text)
+                            lstCustomers.Add(lstItem.Text.Replace(",", "@;@"))
                         Next
                         'Add the list to the query param
                         ds.Parameters.AddWithValue("@SQCustName", String.Join(",", lstCustomers.ToArray))
@@ -335,11 +335,11 @@ Public Class frmRptCustSales
                     End If
                     ' Unlike the summary, the detail query always filters on the selected names,
                     ' even when All is checked.
-                    SalesSQL &= " AND (tblInvoiceDoc.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ',')))"
+                    SalesSQL &= " AND (tblInvoiceDoc.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ',')))"
                     'Create a list
                     Dim lstCustomers As New List(Of String)
                     For Each lstItem As ListViewItem In .lvwNames.SelectedItems
-                        lstCustomers.Add(lstItem.Text)
+                        lstCustomers.Add(lstItem.Text.Replace(",", "@;@"))
                     Next
                     'Add the list to the query param
                     ds.Parameters.AddWithValue("@SQCustName", String.Join(",", lstCustomers.ToArray))
