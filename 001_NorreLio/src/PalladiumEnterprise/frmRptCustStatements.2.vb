@@ -728,11 +728,11 @@ Partial Public Class frmRptCustStatements
                         End If
 
 20202:
-                        strCustEmail = CStr(crReport.tblCustomers.Rows(0)("strEmailStat"))
+                        strCustEmail = crReport.tblCustomers.Rows(0)("strEmailStat").ToString
                         ' A customer without a statement e-mail address is printed instead,
                         ' together with its overdue invoices.
                         If Len(strCustEmail.Trim) = 0 Then
-                            crCompRpt.PrintToPrinter(1, True, 0, 0)
+                            If Not (OptionsForm.optCustDelMethod.Checked AndAlso intDelMethod = 2) Then crCompRpt.PrintToPrinter(1, True, 0, 0)
                             crCompRpt.Close()
                             crCompRpt.Dispose()
                             PrintOverdueInvoices(attachedFiles, lvwSelected.Text)
