@@ -2045,9 +2045,9 @@ skip:
 30303:
                         ' strEmailStat is the statement address. A blank or whitespace address
                         ' falls back to printing the statement and its overdue invoices.
-                        Dim stlEmail As String = CType(dsCust.tblCustomers.Rows(0).Item("strEmailStat"), String)
+                        Dim stlEmail As String = dsCust.tblCustomers.Rows(0).Item("strEmailStat").ToString
                         If Len(stlEmail.Trim) = 0 Then
-                            rptProd.PrintToPrinter(1, True, 0, 0)
+                            If Not (OptionsForm.optCustDelMethod.Checked AndAlso intDelMethod = 2) Then rptProd.PrintToPrinter(1, True, 0, 0)
                             rptProd.Close()
                             rptProd.Dispose()
                             PrintOverdueInvoices(lstGroupItems, lstItem.Text)
@@ -2492,8 +2492,12 @@ bbfDone:
 20202:
                         ' A blank statement address falls back to printing, as in the
                         ' brought-forward branch.
-                        Dim stlEmail As String = CType(dsCust.tblCustomers.Rows(0).Item("strEmailStat"), String)
-                        If Len(stlEmail.Trim) = 0 Then
+                        Dim stlEmail As String = dsCust.tblCustomers.Rows(0).Item("strEmailStat").ToString
+                        If Len(stlEmail.Trim) = 0 AndAlso OptionsForm.optCustDelMethod.Checked AndAlso intDelMethod = 2 Then
+                            ' Already printed with its overdue invoices by the print-and-email delivery above.
+                            rptProd.Close()
+                            rptProd.Dispose()
+                        ElseIf Len(stlEmail.Trim) = 0 Then
                             rptProd.PrintToPrinter(1, True, 0, 0)
                             rptProd.Close()
                             rptProd.Dispose()
