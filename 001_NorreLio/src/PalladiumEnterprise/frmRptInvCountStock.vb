@@ -175,7 +175,7 @@ Public Class frmRptInvCountStock
                     drNewDataRow.Item(0) = CType(drStockCount.Item(0), Int32)
                     ' adding a comma so where this is passed into TVF in instring IN condition will have a
                     ' comma at end of last data to ensure correct processing at TVF
-                    strPartNumbers += drStockCount.Item(1) & ","
+                    strPartNumbers += CStr(drStockCount.Item(1)).Replace(",", "@;@") & ","
                     drNewDataRow.Item(1) = CStr(drStockCount.Item(1))
                     drNewDataRow.Item(2) = CStr(drStockCount.Item(2))
                     ' Column 3 is the quantity after adjustment, on hand plus adjusted qty. For
@@ -203,7 +203,7 @@ Public Class frmRptInvCountStock
                 strPartNumbers = strPartNumbers.TrimEnd(","c)
                 ' Runs only when at least one row was read. Part numbers repeated across lines are
                 ' reduced by DISTINCT, and the location comes from the setup form's combo text.
-                Dim cmdDS2 As New SqlCommand("SELECT * FROM dbo.fnTblInvLocations(@SQLocationCriteria) tblInv WHERE strPartNumber IN (SELECT DISTINCT * FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))", cn)
+                Dim cmdDS2 As New SqlCommand("SELECT * FROM dbo.fnTblInvLocations(@SQLocationCriteria) tblInv WHERE strPartNumber IN (SELECT DISTINCT Replace(Value,'@;@',',') FROM dbo.fnSplitStringAsTable(@SQCriteria, ','))", cn)
                 cmdDS2.Parameters.AddWithValue("@SQLocationCriteria", OptionsForm.cboLocation.Text)
                 cmdDS2.Parameters.AddWithValue("@SQCriteria", strPartNumbers)
                 Dim daDS2 As New SqlDataAdapter(cmdDS2)
