@@ -258,10 +258,10 @@ Public Class frmRptInvPricing
           'read data into dataset
           Dim objScenario As DataRow = ds.tblInvPricelist.Rows.Add()
 
-          ' CStr and CDec throw on a NULL column. That ends the read and goes to the Catch, which
-          ' shows the error and reopens the setup dialog.
+          ' A NULL text in the first three columns, such as an item without a description, is read
+          ' as blank. CStr and CDec throw on other NULL columns, and the Catch shows the error.
           For i As Integer = 0 To 2
-            objScenario.Item(i) = CStr(sdr.Item(i))
+            objScenario.Item(i) = Convert.ToString(sdr.Item(i))
           Next
 
           objScenario.Item(3) = CDec(sdr.Item(3))
