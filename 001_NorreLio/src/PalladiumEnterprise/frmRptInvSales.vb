@@ -687,9 +687,9 @@ Public Class frmRptInvSales
     End Sub
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim sTitle = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Text)
-        ' The export copy is chosen by optSummary at click time. aReportExport and aReportDTExport
+        ' The export copy is chosen by the type last built. aReportExport and aReportDTExport
         ' stay Nothing until LoadReportToExport has run for that mode.
-        If OptionsForm.optSummary.Checked Then
+        If blnExportSummary Then
             clExportReports.arSectionExportToExcel(sTitle, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(sTitle, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -703,7 +703,7 @@ Public Class frmRptInvSales
     End Sub
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim sTitle = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Text)
-        If OptionsForm.optSummary.Checked Then
+        If blnExportSummary Then
             clExportReports.arSectionExportToExcel(sTitle, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(sTitle, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -728,6 +728,7 @@ Public Class frmRptInvSales
     ''' </summary>
     Public aReportExport As arInvSalesSummary
     Public aReportDTExport As arInvSales
+    Private blnExportSummary As Boolean
     Private reportPageCount As Integer = 0
 
     ''' <summary>
@@ -739,6 +740,7 @@ Public Class frmRptInvSales
     Public Sub LoadReportToExport(ByVal dataSet As DataSet)
         ' Reset so RemovePageHeader counts pages from 1 on each run.
         reportPageCount = 0
+        blnExportSummary = OptionsForm.optSummary.Checked
 
         If OptionsForm.optSummary.Checked Then
             aReportExport = New arInvSalesSummary
