@@ -148,7 +148,7 @@ Public Class frmRptInvSegMovement
                 If .lvwNames.Items.Count <> .lvwNames.SelectedItems.Count Then
 
                     'Specific Customer selected
-                    strSQLDT += " AND tblCustomers.strCustName IN (SELECT strCustName FROM tblCustomers WHERE (tblCustomers.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))))"
+                    strSQLDT += " AND tblCustomers.strCustName IN (SELECT strCustName FROM tblCustomers WHERE (tblCustomers.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ','))))"
 
                     If mSystemVariables.MainForm.blnBPToolsMode = False Then
                         'Make sure that the user has permission to all these customers 
@@ -163,12 +163,12 @@ Public Class frmRptInvSegMovement
 
                     For Each item As ListViewItem In .lvwNames.SelectedItems
 
-                        lstSelectedCustName.Add(item.Text)
+                        lstSelectedCustName.Add(item.Text.Replace(",", "@;@"))
 
                     Next
 
-                    ' Names are joined with commas and split again by fnSplitStringAsTable, so a
-                    ' name that contains a comma is matched as two separate values.
+                    ' Names are joined with commas and split again by fnSplitStringAsTable. A comma
+                    ' inside a name is sent as "@;@" and restored after the split.
                     cmdDT.Parameters.AddWithValue("@SQCustName", String.Join(",", lstSelectedCustName.ToArray))
 
                 Else
