@@ -10,6 +10,7 @@ Public Class frmRptInvSegSales
     Private reportPageCount As Integer = 0
     Public aReportExport As arInvSegSalesSum
     Public aReportDTExport As arInvSegSales
+    Private blnExportSummary As Boolean
     ''' <summary>
     ''' Drops the report references, disposes the viewer and forces a collection so report resources
     ''' are released when the window closes. Errors here are ignored so closing always goes ahead.
@@ -221,10 +222,10 @@ Public Class frmRptInvSegSales
                         ' The customer clause always adds the one WHERE, in both branches. This is
                         ' why the date clause after it can begin with AND. Moving or dropping this
                         ' block breaks the SQL.
-                        sqlstr = sqlstr + " WHERE tblCustomers.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))"
+                        sqlstr = sqlstr + " WHERE tblCustomers.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ','))"
                         Dim lstSelectedCriteria As New List(Of String)
                         For Each LVI As ListViewItem In .lvwNames.SelectedItems
-                            lstSelectedCriteria.Add(LVI.Text)
+                            lstSelectedCriteria.Add(LVI.Text.Replace(",", "@;@"))
                         Next
                         cmd.Parameters.AddWithValue("@SQCustName", String.Join(",", lstSelectedCriteria.ToArray))
                     Else
@@ -386,10 +387,10 @@ Public Class frmRptInvSegSales
                         End If
                     End If
                     If Not .lvwNames.Items.Count = .lvwNames.SelectedItems.Count Then
-                        sqlstr = sqlstr + " WHERE tblCustomers.strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCustName, ','))"
+                        sqlstr = sqlstr + " WHERE tblCustomers.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ','))"
                         Dim lstSelectedCriteria As New List(Of String)
                         For Each LVI As ListViewItem In .lvwNames.SelectedItems
-                            lstSelectedCriteria.Add(LVI.Text)
+                            lstSelectedCriteria.Add(LVI.Text.Replace(",", "@;@"))
                         Next
                         cmd.Parameters.AddWithValue("@SQCustName", String.Join(",", lstSelectedCriteria.ToArray))
                     Else
@@ -457,9 +458,8 @@ Public Class frmRptInvSegSales
         Dim FileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
         ' Excel output uses the separately built export copy. PDF and Word use the document shown
         ' in the viewer.
-        If OptionsForm.optSummary.Checked = True Then
-            ' The option and the export copy always match, because OptionsForm only changes
-            ' through an OK that is followed by RefreshForm.
+        If blnExportSummary Then
+            ' The copy is chosen by the type last built, not by the setup's current option.
             clExportReports.arSectionExportToExcel(FileName, Me.aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(FileName, Me.aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -473,7 +473,7 @@ Public Class frmRptInvSegSales
     End Sub
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim FileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optSummary.Checked = True Then
+        If blnExportSummary Then
             clExportReports.arSectionExportToExcel(FileName, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(FileName, Me.aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -497,6 +497,7 @@ Public Class frmRptInvSegSales
         ' The counter must restart before each Run, because RemovePageHeader uses it to tell the
         ' first page from the rest.
         reportPageCount = 0
+        blnExportSummary = OptionsForm.optSummary.Checked
         If OptionsForm.optSummary.Checked = True Then
             aReportExport = New arInvSegSalesSum
             aReportExport.DsInvSegSales1.Merge(dataSet)
