@@ -29,6 +29,7 @@ Public Class frmRptInvSyn
     ''' Export copies built by LoadReportToExport and read by the Excel handlers.
     ''' </summary>
     Public aReportExport As arInvSynSum
+    Private blnExportSummary As Boolean
 
     ''' <summary>
     ''' Drops the report references and disposes the viewer before the form closes. Any exception is
@@ -70,8 +71,8 @@ Public Class frmRptInvSyn
     Private Sub btnRedo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRedo.Click
         Dim Options As frmRptInvSynSetup
         ' Once a setup form exists, the same instance is shown again. Its controls keep the last
-        ' choices, including ones changed before a Cancel, and the Excel handlers and
-        ' RemovePageHeader read those controls.
+        ' choices, including ones changed before a Cancel, and RemovePageHeader reads those
+        ' controls.
         If OptionsForm Is Nothing Then
             Options = New frmRptInvSynSetup
         Else
@@ -982,11 +983,11 @@ Public Class frmRptInvSyn
 
     Private Sub tsmEmail_Excel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim oText As String = String.Format("{0} - {1}", Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Text)
-        If OptionsForm.optSummary.Checked = True Then
+        If blnExportSummary Then
             ' Excel uses the separately run export copy; PDF and Word send the report shown in the
-            ' viewer. If neither summary nor detail is checked, nothing happens.
+            ' viewer.
             arSectionExportToExcel(oText, aReportExport.Document, True, Nothing, "", False, "", False, EnumPasswordType.None)
-        ElseIf OptionsForm.optDetail.Checked = True Then
+        Else
             arSectionExportToExcel(oText, aReportDTExport.Document, True, Nothing, "", False, "", False, EnumPasswordType.None)
         End If
     End Sub
@@ -1001,12 +1002,11 @@ Public Class frmRptInvSyn
 
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim oText As String = String.Format("{0} - {1}", Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Text)
-        If OptionsForm.optSummary.Checked = True Then
+        If blnExportSummary Then
             ' aReportExport and aReportDTExport exist only after a successful run of the matching
-            ' type, so the choice here relies on OptionsForm still matching the last completed
-            ' run.
+            ' type, so the choice follows the type that LoadReportToExport last built.
             arSectionExportToExcel(oText, aReportExport.Document, False, Nothing, "", False, "", False, EnumPasswordType.None)
-        ElseIf OptionsForm.optDetail.Checked = True Then
+        Else
             arSectionExportToExcel(oText, aReportDTExport.Document, False, Nothing, "", False, "", False, EnumPasswordType.None)
         End If
     End Sub
@@ -1025,6 +1025,7 @@ Public Class frmRptInvSyn
         ' Must be reset before Run, so that the first PageStart sees 1 and the first page keeps
         ' Section2.
         reportPageCount = 0
+        blnExportSummary = OptionsForm.optSummary.Checked
 
         If OptionsForm.optCurrent.Checked = True Then
 
