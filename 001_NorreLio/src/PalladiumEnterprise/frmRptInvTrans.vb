@@ -26,6 +26,7 @@ Public Class frmRptInvTrans
     ''' </summary>
     Public aReportExport As arInvTransSummary
     Public aReportDTExport As arInvTrans
+    Private blnExportSummary As Boolean
 
 #End Region
 
@@ -763,9 +764,9 @@ Public Class frmRptInvTrans
 
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim subj As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        ' Excel takes the word-wrapped export copy, not the viewer document. The optSummary choice
-        ' picks which copy, and it must match the last successful refresh.
-        If OptionsForm.optSummary.Checked Then
+        ' Excel takes the word-wrapped export copy, not the viewer document. The type built by the
+        ' last successful refresh picks which copy.
+        If blnExportSummary Then
             clExportReports.arSectionExportToExcel(subj, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(subj, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -782,7 +783,7 @@ Public Class frmRptInvTrans
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim subj As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optSummary.Checked Then
+        If blnExportSummary Then
             clExportReports.arSectionExportToExcel(subj, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(subj, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -817,6 +818,7 @@ Public Class frmRptInvTrans
         ' The counter is reset before Run, because RemovePageHeader relies on it to tell page 1
         ' from later pages.
         reportPageCount = 0
+        blnExportSummary = OptionsForm.optSummary.Checked
 
         If OptionsForm.optSummary.Checked Then
             ' If the report is the summary type
