@@ -466,6 +466,7 @@ Public Class frmRptJournal
     Private Sub tsmEmail_Excel_Click(sender As System.Object, e As System.EventArgs) Handles tsmEmail_Excel.Click
         ' Excel uses aReportExport, whose text boxes and labels do not wrap and whose page header
         ' appears only on the first page.
+        If aReportExport Is Nothing Then Exit Sub
         clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text), aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
@@ -478,6 +479,7 @@ Public Class frmRptJournal
     End Sub
 
     Private Sub tsmExport_Excel_Click(sender As System.Object, e As System.EventArgs) Handles tsmExport_Excel.Click
+        If aReportExport Is Nothing Then Exit Sub
         clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text), aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
