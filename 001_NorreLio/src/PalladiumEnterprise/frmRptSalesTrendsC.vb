@@ -141,17 +141,17 @@ Public Class frmRptSalesTrendsC
                 For Each lstvItem As ListViewItem In Me.OptionsForm.lvwNames.Items
                     If lstvItem.Selected = True Or Me.OptionsForm.optAll.Checked Then
 
-                        aCust.Add(lstvItem.Text)
+                        aCust.Add(lstvItem.Text.Replace(",", "@;@"))
 
                     End If
                 Next lstvItem
 
                 'Get tblCustomers
-                sumCommand = New SqlCommand("SELECT * FROM tblCustomers WHERE strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCust, ','))", mSystemVariables.cn)
+                sumCommand = New SqlCommand("SELECT * FROM tblCustomers WHERE strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCust, ','))", mSystemVariables.cn)
                 sumCommand.CommandTimeout = mSystemVariables.PL_ReportTimeout
                 ' The chosen names go in as one comma-joined parameter, and fnSplitStringAsTable
-                ' splits it on the server. A name that holds a comma is therefore sent as two
-                ' names.
+                ' splits it on the server. A comma inside a name is sent as "@;@" and restored
+                ' after the split.
                 sumCommand.Parameters.AddWithValue("@SQCust", String.Join(Chr(44), aCust.ToArray))
                 With New SqlDataAdapter(sumCommand)
                     .Fill(Me.myDataSetdsSalesTrendsC, "tblCustomers")
@@ -160,7 +160,7 @@ Public Class frmRptSalesTrendsC
                 'Get data for tblSalesTrendsC
                 Dim SQLdc As New SqlCommand("SELECT DATEPART(yyyy, dteJournalDate), DATEPART(m,dteJournalDate) AS Month, ISNULL(SUM(decTotal),0) AS TotalSales, strCustName " &
                                               "FROM tblInvoiceDoc " &
-                                              "WHERE (dteJournalDate BETWEEN @SQStart AND @SQEnd) AND (bitHistoryTrans = 0) AND (strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCust, ','))) " &
+                                              "WHERE (dteJournalDate BETWEEN @SQStart AND @SQEnd) AND (bitHistoryTrans = 0) AND (strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCust, ','))) " &
                                               "GROUP BY strCustName, DATEPART(yyyy, dteJournalDate), DATEPART(m,dteJournalDate) " &
                                               "ORDER BY DATEPART(yyyy, dteJournalDate), DATEPART(m,dteJournalDate)", mSystemVariables.cn) With {.CommandTimeout = mSystemVariables.PL_ReportTimeout}
                 Dim dteTemp As Date
@@ -194,7 +194,7 @@ Public Class frmRptSalesTrendsC
                 ''Get data for tblTotalSales
                 Dim SQLdts As New SqlCommand("SELECT ISNULL(SUM(decTotal),0) AS TotalSales,strCustName " &
                                              "FROM tblInvoiceDoc " &
-                                             "WHERE (strCustName IN (SELECT * FROM fnSplitStringAsTable(@SQCust, ','))) AND (dteJournalDate BETWEEN @SQStart AND @SQEnd) AND (bitHistoryTrans = 0) " &
+                                             "WHERE (strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCust, ','))) AND (dteJournalDate BETWEEN @SQStart AND @SQEnd) AND (bitHistoryTrans = 0) " &
                                              "GROUP BY strCustName", mSystemVariables.cn) With {.CommandTimeout = mSystemVariables.PL_ReportTimeout}
 
                 SQLdts.Parameters.AddWithValue("@SQStart", mSysVariables.dteLYStarted)
