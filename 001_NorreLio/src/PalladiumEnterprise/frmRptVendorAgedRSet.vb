@@ -84,6 +84,8 @@ Public Class frmRptVendorAgedRSet
 
   End Sub
 
+  Private blnPeriodsLoaded As Boolean = False
+
   Private Sub RefreshForm()
     'Reload Names List View
 
@@ -224,11 +226,14 @@ Public Class frmRptVendorAgedRSet
 
       ' Order matters because each assignment fires its handler, which may push the next period
       ' up. Starting from all zeros, loading 30 first makes period 2 become 60 and then period 3
-      ' become 90 before their own values arrive. Every refresh, including each search keystroke,
-      ' resets the periods to the company options.
-      nudPeriod1.Value = nDay1
-      nudPeriod2.Value = nDay2
-      nudPeriod3.Value = nDay3
+      ' become 90 before their own values arrive. Only the first refresh loads the company
+      ' options, so periods the user changed are kept.
+      If Not blnPeriodsLoaded Then
+        nudPeriod1.Value = nDay1
+        nudPeriod2.Value = nDay2
+        nudPeriod3.Value = nDay3
+        blnPeriodsLoaded = True
+      End If
 
     Catch ex As Exception
       mSystemVariables.ErrorDialog.Show(ex, Me, False)
@@ -449,14 +454,14 @@ Public Class frmRptVendorAgedRSet
 
   Private Sub nudPeriod1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod1.ValueChanged
 
-    If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then nudPeriod2.Value = CInt(nudPeriod1.Value) + intPeriodDiff
+    If CInt(nudPeriod1.Value) > CInt(nudPeriod2.Value) Then nudPeriod2.Value = Math.Min(CInt(nudPeriod1.Value) + intPeriodDiff, CInt(nudPeriod2.Maximum))
     dtpPeriod1.Value = DateAdd(DateInterval.Day, CInt(nudPeriod1.Value) * -1, dtpAsAt.Value)
 
   End Sub
 
   Private Sub nudPeriod2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPeriod2.ValueChanged
 
-    If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then nudPeriod3.Value = CInt(nudPeriod2.Value) + intPeriodDiff
+    If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then nudPeriod3.Value = Math.Min(CInt(nudPeriod2.Value) + intPeriodDiff, CInt(nudPeriod3.Maximum))
     dtpPeriod2.Value = DateAdd(DateInterval.Day, CInt(nudPeriod2.Value) * -1, dtpAsAt.Value)
 
   End Sub
@@ -465,7 +470,7 @@ Public Class frmRptVendorAgedRSet
 
     ' Period 3 may not drop below period 2. With period 2 at 60, entering 50 here turns period 3
     ' into 90.
-    If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then nudPeriod3.Value = CInt(nudPeriod2.Value) + intPeriodDiff
+    If CInt(nudPeriod2.Value) > CInt(nudPeriod3.Value) Then nudPeriod3.Value = Math.Min(CInt(nudPeriod2.Value) + intPeriodDiff, CInt(nudPeriod3.Maximum))
     dtpPeriod3.Value = DateAdd(DateInterval.Day, CInt(nudPeriod3.Value) * -1, dtpAsAt.Value)
 
   End Sub
