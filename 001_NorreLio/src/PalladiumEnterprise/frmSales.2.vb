@@ -65,8 +65,8 @@ Partial Public Class frmSales
                 Next
             End If
 
-            ' Cleanup runs when recording is still possible, unless both adjusting flags are set.
-            If btnRecord.Enabled = True And (blnAdjustingInv = False Or blnAdjusting = False) Then
+            ' Cleanup runs when recording is still possible, unless an adjustment is in progress.
+            If btnRecord.Enabled = True And (blnAdjustingInv = False And blnAdjusting = False) Then
                 Dim PLDAL As New DAL(mSysVariables.PL_CurrentConnectionString)
 
 
