@@ -279,10 +279,10 @@ Partial Public Class frmSales
                 'Notification status for Users
                 flxApprovers.Item(flxApprovers.Rows.Count - 1, "strNotification") = dtb.Rows(i)("Notification")
 
-                If dtb.Rows(i)("Notification") = "None" Then
+                If dtb.Rows(i)("Notification").ToString() = "None" Then
                     flxApprovers.Rows(flxApprovers.Rows.Count - 1).AllowEditing = False
                 End If
-                If dtb.Rows(i)("Notification") <> "None" Then
+                If dtb.Rows(i)("Notification").ToString() <> "None" Then
                     flxApprovers.Item(flxApprovers.Rows.Count - 1, "strSendNotification") = "Notify"
                 Else
                     flxApprovers.Rows(flxApprovers.Rows.Count - 1).AllowEditing = False
