@@ -359,7 +359,7 @@ Public Class frmSalesInterest
             If CDec(nP) <= decFirstInstlmnts Then
                 decCoveredAmount = CDec(nP) * decTotPortion
             Else
-                decCoveredAmount = CDec(nP - 1) * decTotPortion + decLastInstlmnt
+                decCoveredAmount = (decFirstInstlmnts - 1) * decTotPortion + decLastInstlmnt
             End If
 
             ' Arrears equal what should be covered less payments net of the deposit. With 300
