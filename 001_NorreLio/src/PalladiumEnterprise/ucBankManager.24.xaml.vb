@@ -62,14 +62,14 @@ Partial Public Class ucBankManager
                 End While
                 dataReader2.Close()
             End Using
-            ' With an instalment of 100, a last instalment of 120 and 12 periods, 13 periods gives
-            ' 12 * 100 + 120 = 1320.
+            ' With an instalment of 100, a last instalment of 120 and 12 periods, 13 or more periods
+            ' give the whole contract, 11 * 100 + 120 = 1220.
             If periods <= paymentPlan.intInstalmentPeriod Then
                 instalments = periods * paymentPlan.decInstalmentAmount
             Else
-                instalments = ((periods - 1) * paymentPlan.decInstalmentAmount) + paymentPlan.decLastInstalmentAmount
+                instalments = ((paymentPlan.intInstalmentPeriod - 1) * paymentPlan.decInstalmentAmount) + paymentPlan.decLastInstalmentAmount
             End If
-            ' For example, 1320 due minus 1000 paid plus 50 interest gives 370.
+            ' For example, 1220 due minus 1000 paid plus 50 interest gives 270.
             amount = instalments - tPayments + tDiscount
         Catch ex As Exception
             ErrorDialog.Show(ex, frmBankManager, False)
