@@ -447,6 +447,7 @@ Public Class ucRptCashBook
                 Catch : End Try
 
             End Try
+            If optHistoryYear.IsChecked = True Then RefreshForm()
         End If
     End Sub
 
