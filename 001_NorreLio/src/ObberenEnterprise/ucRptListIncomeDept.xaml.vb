@@ -657,9 +657,9 @@ Public Class ucRptListIncomeDept
             aReport.DecimalPlaces.Value = CStr(mSystemVariables.PL_CurrencyDecimal)
             aReport.Footer.Value = mSystemVariables.PL_ReportFooter
 
-            ' The currency caption is set only when the selected code equals the home currency
-            ' code.
-            If cboCurrencyCodes.SelectedItem = mSystemVariables.PL_HomeCurrencyCode Then
+            ' The currency caption is set only when the selected code differs from the home
+            ' currency code.
+            If cboCurrencyCodes.SelectedItem <> mSystemVariables.PL_HomeCurrencyCode Then
                 aReport.Currency.Value = String.Format("[{0} (ROE: {1})]", cboCurrency.SelectedItem, nudExchange.Value)
             End If
             aReport.ProfitAfterTax.Value = strProfitAfterTax
@@ -930,7 +930,7 @@ Public Class ucRptListIncomeDept
         aReportExport.Department.Value = intListDepartmentIDName
         aReportExport.DecimalPlaces.Value = CStr(mSystemVariables.PL_CurrencyDecimal)
         aReportExport.Footer.Value = mSystemVariables.PL_ReportFooter
-        If cboCurrencyCodes.SelectedItem = mSystemVariables.PL_HomeCurrencyCode Then
+        If cboCurrencyCodes.SelectedItem <> mSystemVariables.PL_HomeCurrencyCode Then
             aReportExport.Currency.Value = String.Format("[{0} (ROE: {1})]", cboCurrency.SelectedItem, nudExchange.Value)
         End If
         aReportExport.ProfitAfterTax.Value = strProfitAfterTax
