@@ -632,9 +632,9 @@ Public Class ucRptListIncomeDeptC
             ShowOIAsGP.Value = chkShowOIAsGP.IsChecked
             aReport.Parameters("ShowOIAsGP").Values.Add(ShowOIAsGP)
 
-            ' The currency label parameter is added only when the selected code equals the home
-            ' currency code.
-            If cboCurrencyCodes.SelectedItem = mSystemVariables.PL_HomeCurrencyCode Then
+            ' The currency label parameter is added only when the selected code differs from the
+            ' home currency code.
+            If cboCurrencyCodes.SelectedItem <> mSystemVariables.PL_HomeCurrencyCode Then
                 Dim Currency As New GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue
                 Currency.Value = $"[{cboCurrency.SelectedItem} (ROE: {nudExchange.Value})]"
                 aReport.Parameters("Currency").Values.Add(Currency)
@@ -777,7 +777,7 @@ Public Class ucRptListIncomeDeptC
         ShowOIAsGP.Value = chkShowOIAsGP.IsChecked
         aReportExport.Parameters("ShowOIAsGP").Values.Add(ShowOIAsGP)
 
-        If cboCurrencyCodes.SelectedItem = mSystemVariables.PL_HomeCurrencyCode Then
+        If cboCurrencyCodes.SelectedItem <> mSystemVariables.PL_HomeCurrencyCode Then
             Dim Currency As New GrapeCity.ActiveReports.Expressions.ExpressionObjectModel.ParameterValue
             Currency.Value = $"[{cboCurrency.SelectedItem} (ROE: {nudExchange.Value})]"
             aReportExport.Parameters("Currency").Values.Add(Currency)
