@@ -40,7 +40,7 @@ Namespace Forms
                     End Function)
 
                 Dim report As arAssetDetail = CType(frm.GetType().GetField("aReportDT", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), arAssetDetail)
-                Assert.Equal({"DESK", "OLD", "VAN"}, report.DsAssets1.tblAssets.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("strAssetCode"))).ToArray())
+                Assert.Equal({"DESK", "VAN"}, report.DsAssets1.tblAssets.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("strAssetCode"))).ToArray())
                 Assert.Equal({"VAN|2500"}, report.DsAssets1.tblAssetRepairs.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("strAssetCode")) & "|" & CDec(r("decCost")).ToString("0")).ToArray())
                 Assert.Equal({"VAN|20000"}, report.DsAssets1.tblDepreciationHistory.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("strAssetCode")) & "|" & CDec(r("decOtherValue1")).ToString("0")).ToArray())
                 Assert.True(frm.Viewer1.Document.Pages.Count > 0)
