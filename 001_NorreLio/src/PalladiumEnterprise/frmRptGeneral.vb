@@ -6,11 +6,15 @@ Imports GrapeCity.ActiveReports.SectionReportModel
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptGeneral
     ''' <summary>
-    ''' Stays Nothing until the setup dialog is first confirmed with OK. RefreshForm and the
-    ''' drill-down read the user's choices from it.
+    ''' Stays Nothing until the setup dialog is first confirmed with OK. RefreshForm reads the
+    ''' user's choices from it.
     ''' </summary>
     Private OptionsForm As frmRptGeneralSetup
     Private aReport As arGeneral
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
+    Private ShownYearID As Guid
     Private reportPageCount As Integer = 0
     ''' <summary>
     ''' Stays Nothing until the first successful refresh. The Excel handlers dereference it.
@@ -173,23 +177,13 @@ Public Class frmRptGeneral
     ''' <param name="e">The event arguments.</param>
     ''' <remarks></remarks>
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strYear As String = ""
-        Dim uidYearID As New Guid
-        ' Drill-down reads the current options form, so it follows the last confirmed selection.
-        If Me.OptionsForm.optCurrentYear.Checked = True Then
-            strYear = "Current"
-        ElseIf Me.OptionsForm.optPreviousYear.Checked = True Then
-            strYear = "Previous"
-        ElseIf Me.OptionsForm.optHistoryYear.Checked = True Then
-            strYear = "History" : uidYearID = Me.OptionsForm.uidYearID
-        End If
         Dim NewReportForm As frmRptJournal
-        If strYear = "History" Then
+        If ShownYear = "History" Then
             ' Archived years need the year id, so they use the overload that takes uidYearID. The
             ' hyperlink value must convert to an Integer journal number.
-            NewReportForm = New frmRptJournal(CInt(e.HyperLink), uidYearID, Me.OptionsForm.dtpStart.Value, Me.OptionsForm.dtpFinish.Value, strYear, 1D, False)
+            NewReportForm = New frmRptJournal(CInt(e.HyperLink), ShownYearID, ShownStart, ShownFinish, ShownYear, 1D, False)
         Else
-            NewReportForm = New frmRptJournal(CInt(e.HyperLink), Me.OptionsForm.dtpStart.Value, Me.OptionsForm.dtpFinish.Value, strYear, 1D, False)
+            NewReportForm = New frmRptJournal(CInt(e.HyperLink), ShownStart, ShownFinish, ShownYear, 1D, False)
         End If
         NewReportForm.Show(Me)
     End Sub
@@ -446,6 +440,10 @@ Public Class frmRptGeneral
 
             'Assign report to Viewer.
             Me.Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
 
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
