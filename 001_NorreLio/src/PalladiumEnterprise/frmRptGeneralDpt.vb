@@ -8,6 +8,11 @@ Public Class frmRptGeneralDpt
 #Region "Options Form Variables"
     Dim OptionsForm As frmRptGeneralDptSetup
     Dim aReport As arGeneralDept
+    Dim ShownStart As Date
+    Dim ShownFinish As Date
+    Dim ShownYear As String
+    Dim ShownYearID As Guid
+    Dim ShownExchange As Decimal
 
     'Variables used when called as a drill-down
     Private _boolFromDrillDown As Boolean = False
@@ -332,6 +337,11 @@ Public Class frmRptGeneralDpt
                 End If
 
                 Viewer1.LoadDocument(aReport)
+                ShownStart = OptionsForm.dtpStart.Value
+                ShownFinish = OptionsForm.dtpFinish.Value
+                ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+                ShownYearID = OptionsForm.uidYearID
+                ShownExchange = OptionsForm.nudExchange.Value
 
             Else    'This is a call from the trial balance dialog.  Only need data for selected account.
                 lngRelI = lngRelI + 1
@@ -597,18 +607,10 @@ Public Class frmRptGeneralDpt
             End If
 
         Else
-            Dim strYearXX As String = ""
-            If OptionsForm.optCurrentYear.Checked Then
-                strYearXX = "Current"
-            ElseIf OptionsForm.optPreviousYear.Checked Then
-                strYearXX = "Previous"
-            ElseIf OptionsForm.optHistoryYear.Checked Then
-                strYearXX = "History"
-            End If
-            If strYearXX = "History" Then
-                frmRptJournal = New frmRptJournal(CInt(e.HyperLink), OptionsForm.uidYearID, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYearXX, OptionsForm.nudExchange.Value, False)
+            If ShownYear = "History" Then
+                frmRptJournal = New frmRptJournal(CInt(e.HyperLink), ShownYearID, ShownStart, ShownFinish, ShownYear, ShownExchange, False)
             Else
-                frmRptJournal = New frmRptJournal(CInt(e.HyperLink), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYearXX, OptionsForm.nudExchange.Value, False)
+                frmRptJournal = New frmRptJournal(CInt(e.HyperLink), ShownStart, ShownFinish, ShownYear, ShownExchange, False)
             End If
         End If
 
