@@ -13,6 +13,7 @@ Public Class frmRptInvLedger
 
     Public aReportExport As arInvLedgerSum
     Public aReportDTExport As arInvLedger
+    Private exportIsSummary As Boolean = False
 
 #End Region
 
@@ -346,8 +347,8 @@ Public Class frmRptInvLedger
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim strTitle As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
         ' Excel uses the export copy built in LoadReportToExport, whereas PDF and Word send the
-        ' document shown in the viewer.
-        If OptionsForm.optSummary.Checked = True Then
+        ' document shown in the viewer. exportIsSummary records the layout of the copy last built.
+        If exportIsSummary = True Then
             clExportReports.arSectionExportToExcel(strTitle, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strTitle, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -366,7 +367,7 @@ Public Class frmRptInvLedger
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim strTitle As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optSummary.Checked = True Then
+        If exportIsSummary = True Then
             clExportReports.arSectionExportToExcel(strTitle, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strTitle, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -442,6 +443,7 @@ Public Class frmRptInvLedger
             AddHandler aReportDTExport.PageStart, AddressOf RemovePageHeader
             aReportDTExport.Run()
         End If
+        exportIsSummary = OptionsForm.optSummary.Checked
 
     End Sub
 
