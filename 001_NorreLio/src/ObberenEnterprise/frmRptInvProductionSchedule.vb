@@ -18,6 +18,7 @@ Public Class frmRptInvProductionSchedule
     Dim reportPageCount As Integer = 0
     Dim aReportExport As arInvProductionScheduleSum
     Dim aReportDTExport As arInvProductionSchedule
+    Dim exportIsDetail As Boolean = False
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
@@ -289,7 +290,7 @@ Public Class frmRptInvProductionSchedule
         ' The file is named "<company> - Production Schedule".
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optDetail.Checked = True Then
+        If exportIsDetail = True Then
             clExportReports.arSectionExportToPDF(strFileName, aReportDT.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToPDF(strFileName, aReport.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
@@ -299,7 +300,7 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optDetail.Checked = True Then
+        If exportIsDetail = True Then
             ' Excel takes the export copy, which has no wrapping and a header only on the first
             ' page. PDF and Word take the on-screen report.
             clExportReports.arSectionExportToExcel(strFileName, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -312,7 +313,7 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmEmail_Word_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Word.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optDetail.Checked = True Then
+        If exportIsDetail = True Then
             clExportReports.arSectionExportToWord(strFileName, aReportDT.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToWord(strFileName, aReport.Document, True, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
@@ -322,7 +323,7 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmExport_PDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_PDF.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optDetail.Checked = True Then
+        If exportIsDetail = True Then
             clExportReports.arSectionExportToPDF(strFileName, aReportDT.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToPDF(strFileName, aReport.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
@@ -333,7 +334,7 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optDetail.Checked = True Then
+        If exportIsDetail = True Then
             clExportReports.arSectionExportToExcel(strFileName, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strFileName, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -344,7 +345,7 @@ Public Class frmRptInvProductionSchedule
     Private Sub tsmExport_Word_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Word.Click
         Dim strFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optDetail.Checked = True Then
+        If exportIsDetail = True Then
             clExportReports.arSectionExportToWord(strFileName, aReportDT.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToWord(strFileName, aReport.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
@@ -413,6 +414,7 @@ Public Class frmRptInvProductionSchedule
             AddHandler aReportExport.PageStart, AddressOf RemovePageHeader
             aReportExport.Run()
         End If
+        exportIsDetail = OptionsForm.optDetail.Checked
     End Sub
 
     ''' <summary>
