@@ -17,6 +17,7 @@ Public Class frmRptPendingPO
 
     Public aReportExport As NorreLio.PalladiumEnterprise.arPendingPOSummary
     Public aReportDTExport As NorreLio.PalladiumEnterprise.arPendingPO
+    Private exportIsSummary As Boolean
 
     Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -196,9 +197,8 @@ Public Class frmRptPendingPO
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
         tsmEmail_Excel.Click
         Dim title As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        ' Chooses which export copy to send from the current option, so it has to agree with the
-        ' last report built.
-        If Me.OptionsForm.optSummary.Checked Then
+        ' Chooses which export copy to send from exportIsSummary, the layout of the copy last built.
+        If exportIsSummary Then
             clExportReports.arSectionExportToExcel(title, Me.aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(title, Me.aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -218,7 +218,7 @@ Public Class frmRptPendingPO
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
         tsmExport_Excel.Click
         Dim title As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If Me.OptionsForm.optSummary.Checked Then
+        If exportIsSummary Then
             clExportReports.arSectionExportToExcel(title, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(title, Me.aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -307,6 +307,7 @@ Public Class frmRptPendingPO
 
             Me.aReportDTExport.Run()
         End If
+        exportIsSummary = OptionsForm.optSummary.Checked
     End Sub
 
     ''' <summary>
