@@ -225,8 +225,8 @@ Public Class frmRptPendingPQ
         Dim filename As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
         ' Excel uses the export copy built in LoadReportToExport; PDF and Word use the viewer
-        ' document. Both copies are built under the same optSummary setting.
-        If OptionsForm.optSummary.Checked = True Then
+        ' document. exportIsSummary records which of the two copies was built last.
+        If exportIsSummary Then
             arSectionExportToExcel(filename, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             arSectionExportToExcel(filename, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -245,7 +245,7 @@ Public Class frmRptPendingPQ
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim filename As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optSummary.Checked = True Then
+        If exportIsSummary Then
             arSectionExportToExcel(filename, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             arSectionExportToExcel(filename, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -262,6 +262,7 @@ Public Class frmRptPendingPQ
 #Region "Export Report"
     Public aReportExport As arPendingPQSummary
     Public aReportDTExport As arPendingPQ
+    Private exportIsSummary As Boolean
 
     ''' <summary>
     ''' The hyperlink text is used as the requisition document number; each click opens a new
@@ -345,6 +346,7 @@ Public Class frmRptPendingPQ
             aReportDTExport.Run()
 
         End If
+        exportIsSummary = OptionsForm.optSummary.Checked
 
 
     End Sub
