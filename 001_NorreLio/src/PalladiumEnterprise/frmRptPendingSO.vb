@@ -30,6 +30,7 @@ Public Class frmRptPendingSO
     ''' </summary>
     Public aReportExport As arPendingSOSummary
     Public aReportDTExport As arPendingSO
+    Private exportIsSummary As Boolean
 
 #End Region
 
@@ -592,9 +593,9 @@ Public Class frmRptPendingSO
 
     Private Sub tsmEmail_Excel_Click(sender As Object, e As EventArgs) Handles tsmEmail_Excel.Click
         Dim FileName As String = $"{NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName} - {Me.Text}"
-        ' aReportExport is only built when the summary option was chosen, so this check must match
-        ' the option used for the last run.
-        If Me.OptionsForm.optSummary.Checked Then
+        ' aReportExport is only built when the summary option was chosen, so this checks
+        ' exportIsSummary, the option used for the last run.
+        If exportIsSummary Then
             clExportReports.arSectionExportToExcel(FileName, Me.aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Exit Sub
         End If
@@ -611,7 +612,7 @@ Public Class frmRptPendingSO
 
     Private Sub tsmExport_Excel_Click(sender As Object, e As EventArgs) Handles tsmExport_Excel.Click
         Dim FileName As String = $"{NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName} - {Me.Text}"
-        If Me.OptionsForm.optSummary.Checked Then
+        If exportIsSummary Then
             clExportReports.arSectionExportToExcel(FileName, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Exit Sub
         End If
@@ -710,6 +711,7 @@ Public Class frmRptPendingSO
             AddHandler aReportDTExport.PageStart, AddressOf Me.RemovePageHeader
             aReportDTExport.Run()
         End If
+        exportIsSummary = OptionsForm.optSummary.Checked
     End Sub
 
     ''' <summary>
