@@ -34,6 +34,9 @@ Public Class frmRptPersonsPerf
     Private aReportDTAExport As arPersonsPerfAdj
     Private aReportGExport As arPersonsPerfGSum
     Private aReportDTGExport As arPersonsPerfG
+    Private exportIsSummary As Boolean
+    Private exportIsDetail As Boolean
+    Private exportGroupCat As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -991,16 +994,16 @@ Public Class frmRptPersonsPerf
         ' grouping, used when the report was built. That copy must exist, so the report must have
         ' been run at least once.
         If blnDrillDown = False Then
-            If OptionsForm.optSummary.Checked Then
-                If OptionsForm.chkGroupCat.Checked = False Then
+            If exportIsSummary Then
+                If exportGroupCat = False Then
                     clExportReports.arSectionExportToExcel(RepTitle, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 Else
                     'ONE PERIOD MULTI SALES PERSON SUMMARISED GROUPED BY CATEGORY
                     clExportReports.arSectionExportToExcel(RepTitle, aReportGExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 End If
-            ElseIf OptionsForm.optDetail.Checked Then
+            ElseIf exportIsDetail Then
                 'DETAILED INVOICING REPORT BY PERSON
-                If OptionsForm.chkGroupCat.Checked = False Then
+                If exportGroupCat = False Then
                     'ONE PERIOD MULTI SALES PERSON DETAILED
                     clExportReports.arSectionExportToExcel(RepTitle, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 Else
@@ -1029,16 +1032,16 @@ Public Class frmRptPersonsPerf
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmExport_Excel.Click
         Dim RepTitle As String = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Text)
         If blnDrillDown = False Then
-            If OptionsForm.optSummary.Checked Then
-                If OptionsForm.chkGroupCat.Checked = False Then
+            If exportIsSummary Then
+                If exportGroupCat = False Then
                     clExportReports.arSectionExportToExcel(RepTitle, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 Else
                     'ONE PERIOD MULTI SALES PERSON SUMMARISED GROUPED BY CATEGORY
                     clExportReports.arSectionExportToExcel(RepTitle, aReportGExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 End If
-            ElseIf OptionsForm.optDetail.Checked Then
+            ElseIf exportIsDetail Then
                 'DETAILED INVOICING REPORT BY PERSON
-                If OptionsForm.chkGroupCat.Checked = False Then
+                If exportGroupCat = False Then
                     'ONE PERIOD MULTI SALES PERSON DETAILED
                     clExportReports.arSectionExportToExcel(RepTitle, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                 Else
@@ -1198,6 +1201,9 @@ Public Class frmRptPersonsPerf
                 AddHandler aReportDTAExport.PageStart, AddressOf RemovePageHeader
                 aReportDTAExport.Run()
             End If
+            exportIsSummary = OptionsForm.optSummary.Checked
+            exportIsDetail = OptionsForm.optDetail.Checked
+            exportGroupCat = OptionsForm.chkGroupCat.Checked
         Else
             If blnGroupCat = False Then
                 'DRILL DOWN
