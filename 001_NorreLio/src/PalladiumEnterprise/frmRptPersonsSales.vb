@@ -46,6 +46,7 @@ Public Class frmRptPersonsSales
     ''' </summary>
     Public aReportExport As arPersonsSalesSum
     Public aReportDTExport As arPersonsSales
+    Private exportIsSummary As Boolean
 
     Public Sub New()
 
@@ -687,7 +688,7 @@ Public Class frmRptPersonsSales
         ' OptionsForm is Nothing in a drill-down form, so blnDrillDown must be tested first. A
         ' drill-down is always a detail report.
         If blnDrillDown = False Then
-            If OptionsForm.optSummary.Checked Then
+            If exportIsSummary Then
                 clExportReports.arSectionExportToExcel(sFileName, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(sFileName, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -712,7 +713,7 @@ Public Class frmRptPersonsSales
     Private Sub tsmExport_Excel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim sFileName As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
         If blnDrillDown = False Then
-            If OptionsForm.optSummary.Checked Then
+            If exportIsSummary Then
                 clExportReports.arSectionExportToExcel(sFileName, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(sFileName, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -848,6 +849,7 @@ Public Class frmRptPersonsSales
                 ' run the report
                 aReportDTExport.Run()
             End If
+            exportIsSummary = OptionsForm.optSummary.Checked
         Else
             'set up the report
             aReportDTExport = New arPersonsSales
