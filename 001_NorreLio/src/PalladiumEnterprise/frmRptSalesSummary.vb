@@ -17,6 +17,7 @@ Public Class frmRptSalesSummary
     Dim reportPageCount As Integer = 0
     Public aReportExport As arSalesSummary
     Public aReportCExport As arSalesSummaryByCustomer
+    Private exportIsGrouped As Boolean = False
 
     ''' <summary>
     ''' The viewer is disposed on close, and any error during cleanup is ignored.
@@ -243,7 +244,7 @@ Public Class frmRptSalesSummary
         Dim strDesc As String = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
         ' Excel output uses the export copy from LoadReportToExport. PDF and Word use the viewer's
         ' document.
-        If Me.OptionsForm.chkGroupByCust.Checked = False Then
+        If exportIsGrouped = False Then
             clExportReports.arSectionExportToExcel(strDesc, Me.aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strDesc, Me.aReportCExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -266,8 +267,8 @@ Public Class frmRptSalesSummary
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
 
         Dim strDesc As String = String.Format("{0} - {1}", NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
-        ' Same choice as the email menu: the export copy, chosen to match the grouping option.
-        If Me.OptionsForm.chkGroupByCust.Checked = False Then
+        ' Same choice as the email menu: the export copy, chosen by the grouping last built.
+        If exportIsGrouped = False Then
             clExportReports.arSectionExportToExcel(strDesc, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(strDesc, Me.aReportCExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -366,6 +367,7 @@ Public Class frmRptSalesSummary
             AddHandler aReportCExport.PageStart, AddressOf RemovePageHeader
             aReportCExport.Run()
         End If
+        exportIsGrouped = Me.OptionsForm.chkGroupByCust.Checked
     End Sub
 
     ''' <summary>
