@@ -20,7 +20,7 @@ Partial Public Class frmRptSerialNumberTracking
             lotSerialOption = "Lot"
         End If
 
-        If (OptionsForm.optFilterOptItem.Checked = True) Then
+        If (exportIsItem = True) Then
 
             aReportItemExport = New arSerialNumberTrackingItemNew()
             aReportItemExport.DsSerialNumberTrackingNew1.Merge(dataSet)
@@ -97,9 +97,9 @@ Partial Public Class frmRptSerialNumberTracking
         ' Section2 shows only on page one.
         reportPageCount += 1
 
-        ' This must read the same option that LoadReportToExport used, because it decides which
+        ' This must read the same flag that LoadReportToExport used, because it decides which
         ' report type sender is cast to.
-        If (OptionsForm.optFilterOptItem.Checked = True) Then
+        If (exportIsItem = True) Then
 
             If reportPageCount > 1 Then
                 TryCast(sender, arSerialNumberTrackingItemNew).Sections("Section2").Visible = False

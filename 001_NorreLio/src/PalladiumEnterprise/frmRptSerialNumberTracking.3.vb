@@ -1405,6 +1405,7 @@ Namespace NorreLio.PalladiumEnterprise
                     aReportSN.SerialLotType.Value = LotSerial
                     Viewer1.LoadDocument(aReportSN)
                 End If
+                exportIsItem = OptionsForm.optFilterOptItem.Checked
             Catch ex As Exception
                 ' Shows the error, the blank-report case included, then returns to the options
                 ' step so the filters can be changed.

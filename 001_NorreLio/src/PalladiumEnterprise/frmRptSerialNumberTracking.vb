@@ -202,6 +202,7 @@ Public Partial Class frmRptSerialNumberTracking
     Private aReportSN As arSerialNumberTrackingSN
     Private aReportItemExport As arSerialNumberTrackingItemNew
     Private aReportSNExport As arSerialNumberTrackingSN
+    Private exportIsItem As Boolean = False
 
     Private Sub frmRptSerialNumberTracking_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -290,9 +291,9 @@ Public Partial Class frmRptSerialNumberTracking
 
     Private Sub tsmEmail_Excel_Click(sender As Object, e As EventArgs) Handles tsmEmail_Excel.Click
         ' Excel is built from a separate export report over the stored data set, not from the
-        ' viewer's document. The same optFilterOptItem check picks both the data set and the
-        ' report object, so the two If blocks must stay in step.
-        If OptionsForm.optFilterOptItem.Checked Then
+        ' viewer's document. exportIsItem, the layout RefreshForm last loaded, picks both the
+        ' data set and the report object, so the two If blocks must stay in step.
+        If exportIsItem Then
             LoadReportToExport(dsLotTracking)
         Else
             LoadReportToExport(myDataSet)
@@ -300,7 +301,7 @@ Public Partial Class frmRptSerialNumberTracking
 
         Dim sReport As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optFilterOptItem.Checked Then
+        If exportIsItem Then
             clExportReports.arSectionExportToExcel(sReport, aReportItemExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(sReport, aReportSNExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -321,7 +322,7 @@ Public Partial Class frmRptSerialNumberTracking
     Private Sub tsmExport_Excel_Click(sender As Object, e As EventArgs) Handles tsmExport_Excel.Click
         ' Same pairing as the e-mail handler: item data goes with the item export report, and the
         ' other data set goes with the serial number export report.
-        If OptionsForm.optFilterOptItem.Checked Then
+        If exportIsItem Then
             LoadReportToExport(dsLotTracking)
         Else
             LoadReportToExport(myDataSet)
@@ -329,7 +330,7 @@ Public Partial Class frmRptSerialNumberTracking
 
         Dim sReport As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Me.Text)
 
-        If OptionsForm.optFilterOptItem.Checked Then
+        If exportIsItem Then
             clExportReports.arSectionExportToExcel(sReport, aReportItemExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
             clExportReports.arSectionExportToExcel(sReport, aReportSNExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
