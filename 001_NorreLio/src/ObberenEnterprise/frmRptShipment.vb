@@ -160,15 +160,15 @@ Public Class frmRptShipment
         Dim strHeaderExport As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Text)
 
         ' Excel uses the export copy built by LoadReportToExport, not the viewer document. The
-        ' branch must match the one taken there, because both read the same option buttons.
-        If OptionsForm.optSummary.Checked = True Then    'Summary was executed
-            If OptionsForm.optCustomer.Checked = True Then   'Customer
+        ' branch follows exportIsSummary and exportIsCustomer, set there after the copy is built.
+        If exportIsSummary = True Then                   'Summary was executed
+            If exportIsCustomer = True Then                  'Customer
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else                                             'Delivery Route
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportExportDelRoute.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             End If
         Else                                                 'Detailed was executed
-            If OptionsForm.optCustomer.Checked = True Then   'Customer
+            If exportIsCustomer = True Then                  'Customer
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else                                             'Delivery Route
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportDTExportDelRoute.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -208,14 +208,14 @@ Public Class frmRptShipment
 
         Dim strHeaderExport As String = String.Format("{0} - {1}", mSysVariables.PL_CurrentCompanyName, Text)
 
-        If OptionsForm.optSummary.Checked = True Then    'Summary was executed
-            If OptionsForm.optCustomer.Checked = True Then   'Customer
+        If exportIsSummary = True Then                   'Summary was executed
+            If exportIsCustomer = True Then                  'Customer
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else                                             'Delivery Route
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportExportDelRoute.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             End If
         Else                                                 'Detailed was executed
-            If OptionsForm.optCustomer.Checked = True Then   'Customer
+            If exportIsCustomer = True Then                  'Customer
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else                                             'Delivery Route
                 Call clExportReports.arSectionExportToExcel(strHeaderExport, Me.aReportDTExportDelRoute.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -791,6 +791,8 @@ Public Class frmRptShipment
 
             End If
         End If
+        exportIsSummary = OptionsForm.optSummary.Checked
+        exportIsCustomer = OptionsForm.optCustomer.Checked
 
     End Sub
 
@@ -845,6 +847,8 @@ Public Class frmRptShipment
     Public aReportExportDelRoute As arShipmentSummaryDR
     Public aReportDTExport As arShipment
     Public aReportDTExportDelRoute As arShipmentDR
+    Private exportIsSummary As Boolean = False
+    Private exportIsCustomer As Boolean = False
 
     ''' <summary>
     ''' Reset in LoadReportToExport and advanced once per page by RemovePageHeader.
