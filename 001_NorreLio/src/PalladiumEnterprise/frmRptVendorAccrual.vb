@@ -16,6 +16,7 @@ Public Class frmRptVendorAccrual
     Dim reportPageCount As Integer = 0
     Public aReportExport As arVendorAccrualByVendor
     Public aReport2Export As arVendorAccrualByItem
+    Private exportIsByVendor As Boolean = False
 
     ''' <summary>
     ''' Exceptions while releasing the viewer are swallowed so that closing the form is never
@@ -273,9 +274,9 @@ Public Class frmRptVendorAccrual
         Dim docName As String = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
 
         ' Excel uses the separate export instance, while PDF and Word send the viewer's document.
-        If OptionsForm.optByVendor.Checked Then
+        If exportIsByVendor Then
             clExportReports.arSectionExportToExcel(docName, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
-        ElseIf OptionsForm.optByItem.Checked Then
+        Else
             clExportReports.arSectionExportToExcel(docName, aReport2Export.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         End If
     End Sub
@@ -292,9 +293,9 @@ Public Class frmRptVendorAccrual
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
         Dim docName As String = String.Format("{0} - {1}", Settings.mSysVariables.PL_CurrentCompanyName, Me.Text)
-        If OptionsForm.optByVendor.Checked Then
+        If exportIsByVendor Then
             clExportReports.arSectionExportToExcel(docName, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
-        ElseIf OptionsForm.optByItem.Checked Then
+        Else
             clExportReports.arSectionExportToExcel(docName, aReport2Export.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         End If
     End Sub
@@ -362,6 +363,7 @@ Public Class frmRptVendorAccrual
             AddHandler aReport2Export.PageStart, AddressOf RemovePageHeader
             aReport2Export.Run()
         End If
+        exportIsByVendor = OptionsForm.optByVendor.Checked
     End Sub
     ''' <summary>
     ''' Runs at the start of each page of an export run. Section2 shows only on page 1, while
