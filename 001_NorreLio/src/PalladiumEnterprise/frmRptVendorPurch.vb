@@ -52,6 +52,7 @@ Public Class frmRptVendorPurch
     ''' </summary>
     Private aReportExport As arVendorPurchSummary
     Private aReportDTExport As arVendorPurch
+    Private exportIsSummary As Boolean = False
 
     ''' <summary>
     ''' Errors during cleanup are ignored so the window always closes.
@@ -708,7 +709,7 @@ Public Class frmRptVendorPurch
             ' e-mail item and False on every export item.
             clExportReports.arSectionExportToExcel(reportName, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
-            If OptionsForm.optSummary.Checked Then
+            If exportIsSummary Then
                 clExportReports.arSectionExportToExcel(reportName, aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(reportName, aReportDTExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -729,7 +730,7 @@ Public Class frmRptVendorPurch
         If blnIsDrillDown Then
             clExportReports.arSectionExportToExcel(reportName, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
         Else
-            If OptionsForm.optSummary.Checked Then
+            If exportIsSummary Then
                 clExportReports.arSectionExportToExcel(reportName, aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
             Else
                 clExportReports.arSectionExportToExcel(reportName, aReportDTExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
@@ -922,6 +923,7 @@ Public Class frmRptVendorPurch
                 AddHandler aReportDTExport.PageStart, AddressOf RemovePageHeader
                 aReportDTExport.Run()
             End If
+            exportIsSummary = OptionsForm.optSummary.Checked
         End If
     End Sub
 
