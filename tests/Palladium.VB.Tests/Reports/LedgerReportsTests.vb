@@ -123,6 +123,22 @@ Namespace Reports
             End Using
         End Sub
 
+        <Fact>
+        Public Sub GeneralLedgerOmittingQuietAccountsKeepsAnOverdrawnBankBroughtForward()
+            ' More rent than the bank holds: the bank is brought forward overdrawn, with no posting in the period.
+            CreatePostedSampleCompany()
+            Post("PAY2", "Rent", 0, "6000", 1000D, False, "1000", 1000D, True)
+            Using frm = OpenReport(Of frmRptGeneral, frmRptGeneralSetup)("General Ledger",
+                Sub(setup)
+                    setup.dtpStart.Value = #6/11/2026#
+                    setup.dtpFinish.Value = #6/30/2026#
+                    setup.chkOmitClosingBal.Checked = True
+                End Sub)
+                Dim table As DataTable = ReportSetupRun.Field(Of arGeneral)(frm, "aReport").DsGeneral1.tblGeneral
+                Assert.Equal({"1000|-250.00"}, Rows(table, "{0}|{1:0.00}", "Account", "Amount").Where(Function(r) r.StartsWith("1000|")).ToArray())
+            End Using
+        End Sub
+
         ''' <summary>Clicks the viewer's page where its report links to strLink, as the user clicks the linked text.</summary>
         Private Shared Sub ClickLink(ByVal viewer As GrapeCity.ActiveReports.Viewer.Win.Viewer, ByVal strLink As String)
             Dim page = viewer.Document.Pages(0)
