@@ -5,6 +5,10 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptBalSheet
     Dim OptionsForm As frmRptBalSheetSetup
     Dim aReport As arBalSheet
+    Dim ShownAsAt As Date
+    Dim ShownYear As String
+    Dim ShownYearID As Guid
+    Dim ShownExchange As Decimal
 
 
     ''' <summary>
@@ -354,6 +358,10 @@ Public Class frmRptBalSheet
             End If
 
             Viewer1.LoadDocument(aReport)
+            ShownAsAt = OptionsForm.dtpAsAt.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             ' After an error the setup dialog is shown again so the user can change the choices.
@@ -394,25 +402,15 @@ Public Class frmRptBalSheet
         clExportReports.arSectionExportToWord(String.Format("{0} - {1}", Palladium.Common.Settings.mSysVariables.PL_CurrentCompanyName, Me.Text), Me.Viewer1.Document, False, Nothing, "", "", False, clExportReports.EnumPasswordType.None)
     End Sub
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim sTransType As String = ""
-        ' OptionsForm is set here because a report is only loaded after the setup dialog returned
-        ' OK.
-        If OptionsForm.optCurrentYear.Checked Then
-            sTransType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            sTransType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            sTransType = "History"
-        End If
         ' The link text must hold at least two ';'-separated parts, or an IndexOutOfRangeException
         ' is thrown. Archived years also pass the year id to the transaction report.
         Dim sLink As String() = e.HyperLink.Split(";"c)
 
         Dim FormToLoadAgain As frmRptGLTransactions
-        If sTransType = "History" Then
-            FormToLoadAgain = New frmRptGLTransactions(sLink(0), sLink(1), OptionsForm.uidYearID, OptionsForm.dtpAsAt.Value, Nothing, sTransType, OptionsForm.nudExchange.Value)
+        If ShownYear = "History" Then
+            FormToLoadAgain = New frmRptGLTransactions(sLink(0), sLink(1), ShownYearID, ShownAsAt, Nothing, ShownYear, ShownExchange)
         Else
-            FormToLoadAgain = New frmRptGLTransactions(sLink(0), sLink(1), OptionsForm.dtpAsAt.Value, Nothing, sTransType, OptionsForm.nudExchange.Value, False)
+            FormToLoadAgain = New frmRptGLTransactions(sLink(0), sLink(1), ShownAsAt, Nothing, ShownYear, ShownExchange, False)
         End If
         FormToLoadAgain.Show()
     End Sub
