@@ -19,6 +19,13 @@ Public Class frmRptBalSheetComp
     ''' </summary>
     Private OptionsForm As frmRptBalSheetCompSetup
     Private aReport As arBalSheetComp
+    Private ShownAsAt1 As Date
+    Private ShownAsAt2 As Date
+    Private ShownYear1 As String
+    Private ShownYear2 As String
+    Private ShownYearID1 As Guid
+    Private ShownYearID2 As Guid
+    Private ShownExchange As Decimal
 #End Region
 
 #Region " Functions & Procedures "
@@ -603,6 +610,13 @@ Public Class frmRptBalSheetComp
                 aReport.Currency.Value = String.Format("[{0} (ROE: {1})]", OptionsForm.cboCurrency.SelectedItem, OptionsForm.nudExchange.Value)
             End If
             Me.Viewer1.LoadDocument(aReport)
+            ShownAsAt1 = OptionsForm.dtpAsAt1.Value
+            ShownAsAt2 = OptionsForm.dtpAsAt2.Value
+            ShownYear1 = If(OptionsForm.optCurrentYear1.Checked, "Current", If(OptionsForm.optPreviousYear1.Checked, "Previous", If(OptionsForm.optHistoryYear1.Checked, "History", "")))
+            ShownYear2 = If(OptionsForm.optCurrentYear2.Checked, "Current", If(OptionsForm.optPreviousYear2.Checked, "Previous", If(OptionsForm.optHistoryYear2.Checked, "History", "")))
+            ShownYearID1 = OptionsForm.uidYearID1
+            ShownYearID2 = OptionsForm.uidYearID2
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
@@ -662,15 +676,7 @@ Public Class frmRptBalSheetComp
     End Sub
 
     Private Sub Viewer1_HyperLink(sender As Object, e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strAccountType As String = ""
-        ' Links exist only in a loaded report, and a report loads only after OptionsForm is set.
-        If OptionsForm.optCurrentYear1.Checked = True Then
-            strAccountType = "Current"
-        ElseIf OptionsForm.optPreviousYear1.Checked = True Then
-            strAccountType = "Previous"
-        ElseIf OptionsForm.optHistoryYear1.Checked = True Then
-            strAccountType = "History"
-        End If
+        Dim strAccountType As String = ShownYear1
 
         ' The link text must hold at least three ";"-separated parts (GL from, GL to, period), or
         ' indexing throws. "Per1" selects period 1; any other value selects period 2.
@@ -679,13 +685,7 @@ Public Class frmRptBalSheetComp
         Dim strGLNumberTo As String = strSplitHyperLink(1)
         Dim strPeriod As String = strSplitHyperLink(2)
         If strPeriod <> "Per1" Then
-            If OptionsForm.optCurrentYear2.Checked = True Then
-                strAccountType = "Current"
-            ElseIf OptionsForm.optPreviousYear2.Checked = True Then
-                strAccountType = "Previous"
-            ElseIf OptionsForm.optHistoryYear2.Checked = True Then
-                strAccountType = "History"
-            End If
+            strAccountType = ShownYear2
         End If
 
 
@@ -695,15 +695,15 @@ Public Class frmRptBalSheetComp
         If strAccountType = "History" Then
 
             If strPeriod = "Per1" Then
-                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, OptionsForm.uidYearID1, OptionsForm.dtpAsAt1.Value, Nothing, strAccountType, OptionsForm.nudExchange.Value)
+                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, ShownYearID1, ShownAsAt1, Nothing, strAccountType, ShownExchange)
             Else
-                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, OptionsForm.uidYearID2, OptionsForm.dtpAsAt2.Value, Nothing, strAccountType, OptionsForm.nudExchange.Value)
+                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, ShownYearID2, ShownAsAt2, Nothing, strAccountType, ShownExchange)
             End If
         Else
             If strPeriod = "Per1" Then
-                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, OptionsForm.dtpAsAt1.Value, Nothing, strAccountType, OptionsForm.nudExchange.Value, False)
+                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, ShownAsAt1, Nothing, strAccountType, ShownExchange, False)
             Else
-                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, OptionsForm.dtpAsAt2.Value, Nothing, strAccountType, OptionsForm.nudExchange.Value, False)
+                Form = New frmRptGLTransactions(strGLNumberFrom, strGLNumberTo, ShownAsAt2, Nothing, strAccountType, ShownExchange, False)
             End If
 
         End If
