@@ -5,11 +5,15 @@ Imports NorreLio.Palladium.Common.Settings.mSysVariables
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptBalSheetDept
     ''' <summary>
-    ''' This stays Nothing until the setup dialog is first accepted. RefreshForm and the hyperlink
-    ''' handler read every report choice from it.
+    ''' This stays Nothing until the setup dialog is first accepted. RefreshForm reads every
+    ''' report choice from it.
     ''' </summary>
     Dim OptionsForm As frmRptBalSheetDeptSet
     Dim aReport As arBalSheetDept
+    Dim ShownAsAt As Date
+    Dim ShownYear As String
+    Dim ShownYearID As Guid
+    Dim ShownExchange As Decimal
 
     ''' <summary>
     ''' A minimized main form is restored first, because BringToFront alone leaves it minimized.
@@ -832,6 +836,10 @@ Public Class frmRptBalSheetDept
             End If
 
             Me.Viewer1.LoadDocument(aReport)
+            ShownAsAt = OptionsForm.dtpAsAt.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             ' After any failure the setup dialog reopens. Cancelling it then closes the form if no
@@ -910,18 +918,10 @@ Public Class frmRptBalSheetDept
     End Sub
 
     ''' <summary>
-    ''' Hyperlinks exist only in a loaded report, so OptionsForm is set whenever this runs. The year
-    ''' option chosen there decides which ledger tables the drill-down uses.
+    ''' The year option the report on screen was built with decides which ledger tables the
+    ''' drill-down uses.
     ''' </summary>
     Private Sub Viewer1_HyperLink(sender As System.Object, e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strType As String = ""
-        If OptionsForm.optCurrentYear.Checked Then
-            strType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            strType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            strType = "History"
-        End If
 
         ' The link must hold at least three fields separated by ";". Fields 0 and 1 are passed
         ' unchanged, and field 2 is cut at its first space, so "12 Sales" becomes "12".
@@ -929,14 +929,14 @@ Public Class frmRptBalSheetDept
 
         Dim genLedger As frmRptGeneralDpt
         ' Only archived years pass uidYearID, through a separate constructor overload.
-        If strType = "History" Then
+        If ShownYear = "History" Then
             genLedger = New frmRptGeneralDpt(datafromReport(0), datafromReport(1), _
-                                             OptionsForm.uidYearID, OptionsForm.dtpAsAt.Value, Nothing, _
-                                             strType, OptionsForm.nudExchange.Value, datafromReport(2).Split(CChar(" "))(0))
+                                             ShownYearID, ShownAsAt, Nothing, _
+                                             ShownYear, ShownExchange, datafromReport(2).Split(CChar(" "))(0))
         Else
             genLedger = New frmRptGeneralDpt(datafromReport(0), datafromReport(1), _
-                                             OptionsForm.dtpAsAt.Value, Nothing, _
-                                             strType, OptionsForm.nudExchange.Value, datafromReport(2).Split(CChar(" "))(0))
+                                             ShownAsAt, Nothing, _
+                                             ShownYear, ShownExchange, datafromReport(2).Split(CChar(" "))(0))
         End If
 
         genLedger.Show(Me)
