@@ -10,6 +10,9 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptBudgetBalanceSheet
     Dim OptionsForm As frmRptBudgetBalanceSheetSetup
     Dim aReport As arBudgetBalSheet
+    Dim ShownStart As Date
+    Dim ShownFinish As Date
+    Dim ShownYear As String
 
     Private Sub btnHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHome.Click
         ' BringToFront alone does not restore a minimized window, so the window is set to Normal
@@ -375,6 +378,9 @@ Public Class frmRptBudgetBalanceSheet
                 aReport.DecimalPlaces.Value = PL_CurrencyDecimal
                 aReport.Footer.Value = mSystemVariables.PL_ReportFooter
                 Viewer1.LoadDocument(aReport)
+                ShownStart = OptionsForm.dtpStart.Value
+                ShownFinish = OptionsForm.dtpFinish.Value
+                ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", ""))
             Catch ex As Exception
                 ErrorDialog.Show(ex, Me, False)
                 ' After any failure the setup dialog reopens. Cancelling it closes the window if
@@ -420,18 +426,10 @@ Public Class frmRptBudgetBalanceSheet
     End Sub
 
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strYear As String = ""
-
-        ' strYear stays empty if neither year option is checked.
-        If OptionsForm.optCurrentYear.Checked Then
-            strYear = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            strYear = "Previous"
-        End If
         ' The hyperlink text must hold at least two ';'-separated parts, which become the first
         ' two arguments of frmRptGLTransactions. Fewer parts raise IndexOutOfRangeException.
         Dim link() As String = e.HyperLink.Split(";"c)
-        Dim RPT = New frmRptGLTransactions(link(0), link(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYear, 1D, False)
+        Dim RPT = New frmRptGLTransactions(link(0), link(1), ShownStart, ShownFinish, ShownYear, 1D, False)
         RPT.Show()
     End Sub
 
