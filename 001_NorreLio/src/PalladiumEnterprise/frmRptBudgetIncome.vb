@@ -4,6 +4,9 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptBudgetIncome
     Private OptionsForm As frmRptBudgetIncomeSetup
     Private aReport As arBudgetIncome
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
 
     Private Sub btnHome_Click(sender As System.Object, e As System.EventArgs) Handles btnHome.Click
         ' BringToFront alone does not restore a minimized window.
@@ -468,6 +471,9 @@ Public Class frmRptBudgetIncome
 
             'View the report
             Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", ""))
 
         Catch ex As Exception
             ' Any failure, including a blank report, shows the error and reopens the options. This
@@ -515,14 +521,6 @@ Public Class frmRptBudgetIncome
 
 #Region "Hyperlink to Ledgers and other sub-reports"
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim yr As String = ""
-        ' If neither year option is checked, yr stays empty.
-        If OptionsForm.optCurrentYear.Checked = True Then
-            yr = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked = True Then
-            yr = "Previous"
-        End If
-
         Dim linkparm() As String
         ' The report hyperlink must hold at least two values separated by ';', and the first two
         ' go to the ledger window.
@@ -530,7 +528,7 @@ Public Class frmRptBudgetIncome
 
         ' Drill-down uses the actual date range, not the budget months.
         Dim tfrmGL As New frmRptGLTransactions(linkparm(0), linkparm(1), _
-        OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, yr, 1, False)
+        ShownStart, ShownFinish, ShownYear, 1, False)
         tfrmGL.Show(Me)
     End Sub
 #End Region
