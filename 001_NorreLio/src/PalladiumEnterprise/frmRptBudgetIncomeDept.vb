@@ -14,6 +14,9 @@ Public Class frmRptBudgetIncomeDept
 
     'the report that this form will display
     Private aReport As arBudgetIncomeDept
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
 
     ''' <summary>
     ''' BringToFront alone does not restore a minimized window, so the main window is restored
@@ -504,6 +507,9 @@ Public Class frmRptBudgetIncomeDept
             Me.aReport.Footer.Value = mSystemVariables.PL_ReportFooter
 
             Me.Viewer1.LoadDocument(Me.aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", ""))
 
         Catch ex As Exception
             ' After any error the options dialog is reopened; cancelling it closes the form if
@@ -556,14 +562,8 @@ Public Class frmRptBudgetIncomeDept
     ''' checked.
     ''' </summary>
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strYear As String = ""
-        If OptionsForm.optCurrentYear.Checked = True Then
-            strYear = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked = True Then
-            strYear = "Previous"
-        End If
         Dim fields() As String = e.HyperLink.Split(";"c)
-        Dim gp As New frmRptGeneralDpt(fields(0), fields(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strYear, 1D, fields(2).Split(" "c)(0))
+        Dim gp As New frmRptGeneralDpt(fields(0), fields(1), ShownStart, ShownFinish, ShownYear, 1D, fields(2).Split(" "c)(0))
         ' The detail window is shown modeless and owned by this form.
         gp.Show(Me)
     End Sub
