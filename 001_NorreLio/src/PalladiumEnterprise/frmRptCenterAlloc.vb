@@ -10,6 +10,9 @@ Public Class frmRptCenterAlloc
     Dim OptionsForm As frmRptCenterAllocSetup
     Dim aReportDT As arCenterAllocDT
     Dim aReport As arCenterAllocSum
+    Dim ShownStart As Date
+    Dim ShownFinish As Date
+    Dim ShownYear As String
 
     Private Sub btnHome_Click(sender As Object, e As EventArgs) Handles btnHome.Click
         ' BringToFront alone does not restore a minimized window, so it is set back to Normal
@@ -529,6 +532,9 @@ Public Class frmRptCenterAlloc
                     aReportDT.Footer.Value = PL_ReportFooter
                     Me.Viewer1.LoadDocument(aReportDT)
                 End If
+                ShownStart = OptionsForm.dtpStart.Value
+                ShownFinish = OptionsForm.dtpFinish.Value
+                ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", ""))
             Catch ex As Exception
                 ' On any failure, including NoDataFoundException, the error is shown and the setup
                 ' dialog reopens so the criteria can be changed. Accepting it calls RefreshForm
@@ -581,18 +587,12 @@ Public Class frmRptCenterAlloc
     End Sub
 
     Private Sub Viewer1_HyperLink(sender As Object, e As HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim tType As String = ""
-        ' tType stays empty if neither year option is checked. The report queries themselves only
-        ' look at optCurrentYear.
-        If OptionsForm.optCurrentYear.Checked Then
-            tType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            tType = "Previous"
-        End If
+        ' ShownYear stays empty if neither year option was checked. The report queries themselves
+        ' only look at optCurrentYear.
         ' The hyperlink text is split on ';' and must hold at least two parts. The first two are
-        ' passed to frmRptGLTransactions together with the date range from the criteria.
+        ' passed to frmRptGLTransactions together with the date range of the report on screen.
         Dim tLink() As String = e.HyperLink.Split(";"c)
-        Dim tfrm As New frmRptGLTransactions(tLink(0), tLink(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, tType, 1D, False)
+        Dim tfrm As New frmRptGLTransactions(tLink(0), tLink(1), ShownStart, ShownFinish, ShownYear, 1D, False)
         tfrm.Show(Me)
     End Sub
 
