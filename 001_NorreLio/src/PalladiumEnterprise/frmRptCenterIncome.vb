@@ -15,6 +15,9 @@ Public Class frmRptCenterIncome
     Private OptionsForm As frmRptCenterIncomeSetup
     Private aReport As arCenterIncomeSum
     Private aReportDT As arCenterIncomeDT
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
 
     Private Sub btnHome_Click(sender As Object, e As EventArgs) Handles btnHome.Click
         ' BringToFront alone does not restore a minimized window, so the main window is restored
@@ -624,6 +627,9 @@ Public Class frmRptCenterIncome
 
                 Viewer1.LoadDocument(aReportDT)
             End If
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", ""))
 
         Catch ex As Exception
             ' The error dialog comes first, then setup reopens; cancelling there can close the
@@ -688,23 +694,15 @@ Public Class frmRptCenterIncome
 
     ''' <summary>
     ''' Opens the ledger transactions behind a clicked line. The year flag is "Current" or
-    ''' "Previous" and stays empty if neither option is checked.
+    ''' "Previous" and stays empty if neither option was checked.
     ''' </summary>
     Private Sub Viewer1_HyperLink(sender As Object, e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strCurrentYear = ""
-
-        If OptionsForm.optCurrentYear.Checked Then
-            strCurrentYear = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            strCurrentYear = "Previous"
-        End If
-
         ' The link text is split on ';' and must have at least two parts, or the indexing below
         ' throws.
         Dim JourNum = e.HyperLink.Split(";"c)
-        ' The dates come from the setup dialog, so the ledger window covers the same range as this
-        ' report.
-        Dim frmMyGLTrans As New frmRptGLTransactions(JourNum(0), JourNum(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strCurrentYear, 1D, True)
+        ' The dates are those this report was built from, so the ledger window covers the same
+        ' range as this report.
+        Dim frmMyGLTrans As New frmRptGLTransactions(JourNum(0), JourNum(1), ShownStart, ShownFinish, ShownYear, 1D, True)
         frmMyGLTrans.Show(Me)
     End Sub
 
