@@ -6,6 +6,9 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptCentersCompare
     Dim OptionsForm As frmRptCentersCompareSetup
     Dim aReport As arCentersCompare
+    Dim ShownStart As Date
+    Dim ShownFinish As Date
+    Dim ShownYear As String
 
     Private Sub btnHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHome.Click
         If MainForm.WindowState = FormWindowState.Minimized Then
@@ -317,6 +320,9 @@ Public Class frmRptCentersCompare
             aReport.DecimalPlaces.Value = PL_CurrencyDecimal
             aReport.Footer.Value = PL_ReportFooter
             Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", ""))
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
             ' After any failure the setup dialog reopens. Choosing OK there runs RefreshForm
@@ -361,18 +367,10 @@ Public Class frmRptCentersCompare
     End Sub
 
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim budget As String = ""
-        ' budget stays empty if neither year option is checked.
-        If OptionsForm.optCurrentYear.Checked Then
-            budget = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            budget = "Previous"
-        End If
-
         ' The hyperlink text is split on ";". The first two parts go to the ledger transactions
         ' window together with the report's actual date range and the year choice.
         Dim dr() As String = e.HyperLink.Split(";"c)
-        Dim newReport As New frmRptGLTransactions(dr(0), dr(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, budget, 1D, False)
+        Dim newReport As New frmRptGLTransactions(dr(0), dr(1), ShownStart, ShownFinish, ShownYear, 1D, False)
         newReport.Show()
     End Sub
 
