@@ -252,25 +252,8 @@ Partial Public Class frmRptCustAgedR
             blnDrillDown = True
 
             strCustomerDD = e.HyperLink
-            ' Every option is copied from the options form at click time. Changes made there since
-            ' the report ran apply to the drill-down.
-            intPeriod1DD = OptionsForm.nudPeriod1.Value
-            intPeriod2DD = OptionsForm.nudPeriod2.Value
-            intPeriod3DD = OptionsForm.nudPeriod3.Value
-            intDaysDD = OptionsForm.nudDays.Value
-            blnCalcAgeDD = OptionsForm.chkUseCalAge.Checked
-            dtAsAtDD = OptionsForm.dtpAsAt.Value
-            blnSummaryDD = OptionsForm.optSummary.Checked
-            blnShowDocDD = OptionsForm.optShowDoc.Checked
-            blnShowForeignDD = OptionsForm.chkShowForeign.Checked
-            blnSortNumberDD = OptionsForm.optSortNumber.Checked
-            blnAllocationDD = OptionsForm.optAllocation.Checked
-            blnNetValueDD = OptionsForm.optNetValue.Checked
-            blnShowDueDD = OptionsForm.optShowDue.Checked
-            strTermDD = OptionsForm.cboTerms.Text
-            blnAllowReceiptsToSalesOrdersDD = OptionsForm.chkOpenSalesOrder.Checked
-            blnGroupByTermsDD = OptionsForm.chkGroupByTerms.Checked
-            blnActiveWrapDD = OptionsForm.chkActivateWrap.Checked
+            ' Every other option is the one RefreshForm built the report on screen from, so changes
+            ' made in the options form since, and then cancelled, do not apply to the drill-down.
             ' Arguments are positional. Summary comes after AllowReceiptsToSalesOrders, not in
             ' field order, so keep this call in step with the constructor signature.
             Dim frmRptCustAgedRDD As New frmRptCustAgedR(strCustomerDD, intPeriod1DD, intPeriod2DD, intPeriod3DD, intDaysDD, blnCalcAgeDD, dtAsAtDD, blnShowDocDD, blnShowForeignDD, blnSortNumberDD, blnAllocationDD, blnNetValueDD, blnShowDueDD, strTermDD, blnAllowReceiptsToSalesOrdersDD, blnSummaryDD, blnGroupByTermsDD, blnActiveWrapDD, blnDrillDown)
