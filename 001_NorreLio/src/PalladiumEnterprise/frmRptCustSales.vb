@@ -269,6 +269,20 @@ Public Class frmRptCustSales
                 aReport.DecimalPlaces.Value = CStr(PL_CurrencyDecimal)
                 aReport.ReportFooter.Value = mSystemVariables.PL_ReportFooter
                 Viewer1.LoadDocument(aReport)
+                With OptionsForm
+                    blnAcctSets = .optAcctSets.Checked
+                    blnAssets = .optAssets.Checked
+                    blnItem = .optItem.Checked
+                    blnService = .optService.Checked
+                    blnBuyout = .optBuyout.Checked
+                    blnAllItems = .optAllItems.Checked
+                    dteStart = .dtpStart.Value
+                    dteFinish = .dtpFinish.Value
+                    strItems = New List(Of String)
+                    For Each lstItem As ListViewItem In .lvwItems.SelectedItems
+                        strItems.Add(lstItem.Text)
+                    Next
+                End With
             Else
                 'Detail Report
                 'Create new report object
@@ -554,25 +568,12 @@ Public Class frmRptCustSales
 #Region "Viewer Events"
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
         ' A non-null summary report means the link value is a customer name. A new detail window
-        ' is opened with a copy of the current option flags, dates and selected item texts.
+        ' is opened with the option flags, dates and selected item texts the summary was built
+        ' from, kept by RefreshForm.
         If Not aReport Is Nothing Then
-            With OptionsForm
-                blnAcctSets = .optAcctSets.Checked
-                blnAssets = .optAssets.Checked
-                blnItem = .optItem.Checked
-                blnService = .optService.Checked
-                blnBuyout = .optBuyout.Checked
-                blnAllItems = .optAllItems.Checked
-                strCustomer = CStr(e.HyperLink)
-                dteStart = OptionsForm.dtpStart.Value
-                dteFinish = OptionsForm.dtpFinish.Value
-                strItems = New List(Of String)
-                For Each lstItem As ListViewItem In .lvwItems.SelectedItems
-                    strItems.Add(lstItem.Text)
-                Next
-                Dim newWindow As New frmRptCustSales(blnAcctSets, blnAssets, blnItem, blnService, blnAllItems, strCustomer, dteStart, dteFinish, strItems, blnBuyout)
-                newWindow.Show()
-            End With
+            strCustomer = CStr(e.HyperLink)
+            Dim newWindow As New frmRptCustSales(blnAcctSets, blnAssets, blnItem, blnService, blnAllItems, strCustomer, dteStart, dteFinish, strItems, blnBuyout)
+            newWindow.Show()
         ElseIf Not aReportDT Is Nothing Then
             ' In the detail report the link is a document number. Numbers starting with "IJB" open
             ' the workshop job view, and every other number opens in the sales window as an
