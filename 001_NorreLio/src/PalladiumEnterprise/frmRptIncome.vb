@@ -5,6 +5,11 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptIncome
     Private OptionsForm As frmRptIncomeSetup
     Private aReport As arIncome
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownExchange As Decimal
 
 #Region "Constructors & Designer Recreation"
     Public Sub New()
@@ -431,6 +436,11 @@ Public Class frmRptIncome
             ' currency.
             If OptionsForm.cboCurrencyCodes.SelectedItem <> PL_HomeCurrencyCode Then aReport.Currency.Value = String.Format("[{0} (ROE: {1})]", OptionsForm.cboCurrency.SelectedItem, OptionsForm.nudExchange.Value)
             Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
             ' After an error the options dialog reopens so different choices can be tried.
@@ -477,24 +487,16 @@ Public Class frmRptIncome
 
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
         'Code for sub-report & Hyperlinks
-        Dim ReportType As String = ""
-        If OptionsForm.optCurrentYear.Checked Then
-            ReportType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            ReportType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            ReportType = "History"
-        End If
         ' The link text must have at least two ';'-separated parts. The first two are passed to
         ' the transactions report.
         Dim str As String() = e.HyperLink.Split(";"c)
         Dim newReport As frmRptGLTransactions
-        If ReportType = "History" Then
+        If ShownYear = "History" Then
             ' Only archived years pass the year ID. The other constructor takes a trailing False
             ' instead.
-            newReport = New frmRptGLTransactions(str(0), str(1), OptionsForm.uidYearID, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, ReportType, OptionsForm.nudExchange.Value)
+            newReport = New frmRptGLTransactions(str(0), str(1), ShownYearID, ShownStart, ShownFinish, ShownYear, ShownExchange)
         Else
-            newReport = New frmRptGLTransactions(str(0), str(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, ReportType, OptionsForm.nudExchange.Value, False)
+            newReport = New frmRptGLTransactions(str(0), str(1), ShownStart, ShownFinish, ShownYear, ShownExchange, False)
         End If
         newReport.Show()
     End Sub
