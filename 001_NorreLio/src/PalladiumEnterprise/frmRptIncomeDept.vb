@@ -8,6 +8,11 @@ Public Class frmRptIncomeDept
     Private OptionsForm As frmRptIncomeDeptSet
 
     Private aReport As arIncomeDept
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownExchange As Decimal
 
 #Region "Form Operations"
     Private Sub btnHome_Click(sender As Object, e As System.EventArgs) Handles btnHome.Click
@@ -424,6 +429,11 @@ Public Class frmRptIncomeDept
                 aReport.Currency.Value = String.Format("[{0} (ROE: {1})]", OptionsForm.cboCurrency.SelectedItem, OptionsForm.nudExchange.Value)
             End If
             Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             btnRedo.PerformClick()
@@ -473,23 +483,15 @@ Public Class frmRptIncomeDept
     End Sub
 
     Private Sub Viewer1_HyperLink(sender As System.Object, e As HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim sReportType As String = ""
-        If OptionsForm.optCurrentYear.Checked Then
-            sReportType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            sReportType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            sReportType = "History"
-        End If
         ' The hyperlink text must hold at least three ';'-separated fields. Only the first
         ' space-separated word of the third field is passed on. The archived year also passes
         ' uidYearID.
         Dim aString() As String = e.HyperLink.Split(New Char() {";"c})
-        If sReportType = "History" Then
-            Dim ChildForm As New frmRptGeneralDpt(aString(0), aString(1), OptionsForm.uidYearID, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, sReportType, OptionsForm.nudExchange.Value, aString(2).Split(New Char() {" "c})(0))
+        If ShownYear = "History" Then
+            Dim ChildForm As New frmRptGeneralDpt(aString(0), aString(1), ShownYearID, ShownStart, ShownFinish, ShownYear, ShownExchange, aString(2).Split(New Char() {" "c})(0))
             ChildForm.Show(Me)
         Else
-            Dim ChildForm As New frmRptGeneralDpt(aString(0), aString(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, sReportType, OptionsForm.nudExchange.Value, aString(2).Split(New Char() {" "c})(0))
+            Dim ChildForm As New frmRptGeneralDpt(aString(0), aString(1), ShownStart, ShownFinish, ShownYear, ShownExchange, aString(2).Split(New Char() {" "c})(0))
             ChildForm.Show(Me)
         End If
     End Sub
