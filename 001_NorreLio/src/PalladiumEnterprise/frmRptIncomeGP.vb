@@ -3,6 +3,11 @@ Public Class frmRptIncomeGP
 
     Private OptionsForm As frmRptIncomeGPSetup
     Private aReport As arIncomeGP
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownExchange As Decimal
 
     Private Sub btnHome_Click(sender As System.Object, e As System.EventArgs) Handles btnHome.Click
         ' A minimised window is restored first, because bringing it to the front alone would not
@@ -287,6 +292,11 @@ Public Class frmRptIncomeGP
             End If
 
             Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             ' After an error the setup is shown again. Cancelling it then closes the form if the
@@ -333,26 +343,16 @@ Public Class frmRptIncomeGP
 
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
 
-        Dim strTrading As String = ""
-
-        If OptionsForm.optCurrentYear.Checked Then
-            strTrading = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            strTrading = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            strTrading = "History"
-        End If
-
         ' The link text is split on ";" and must hold at least two parts, otherwise indexing
-        ' throws. Links exist only on a loaded report, so OptionsForm is set here.
+        ' throws. Links exist only on a loaded report, so the Shown values are set here.
         Dim strValue() As String = e.HyperLink.Split(";"c)
         Dim oTrans As frmRptGLTransactions
         ' Only the history form is given the year ID. The other constructor takes a trailing False
         ' instead.
-        If strTrading = "History" Then
-            oTrans = New frmRptGLTransactions(strValue(0), strValue(1), OptionsForm.uidYearID, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strTrading, OptionsForm.nudExchange.Value)
+        If ShownYear = "History" Then
+            oTrans = New frmRptGLTransactions(strValue(0), strValue(1), ShownYearID, ShownStart, ShownFinish, ShownYear, ShownExchange)
         Else
-            oTrans = New frmRptGLTransactions(strValue(0), strValue(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strTrading, OptionsForm.nudExchange.Value, False)
+            oTrans = New frmRptGLTransactions(strValue(0), strValue(1), ShownStart, ShownFinish, ShownYear, ShownExchange, False)
         End If
 
         oTrans.Show(Me)
