@@ -11,6 +11,11 @@ Public Class frmRptIncomeMini
     Private OptionsForm As frmRptIncomeMiniSetup
 
     Private aReport As arIncomeMini
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownExchange As Decimal
 
     ''' <summary>
     ''' BringToFront alone leaves a minimized window minimized, so restore it first.
@@ -256,6 +261,11 @@ Public Class frmRptIncomeMini
             End If
 
             Viewer1.LoadDocument(aReport)
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As System.Exception
             Call ErrorDialog.Show(ex, Me, False)
@@ -312,23 +322,14 @@ Public Class frmRptIncomeMini
     End Sub
 
     Private Sub Viewer1_HyperLink(sender As Object, e As HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strBalanceType As String = ""
-        If OptionsForm.optCurrentYear.Checked Then
-            strBalanceType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            strBalanceType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            strBalanceType = "History"
-        End If
-
         ' The link must have at least two ';'-separated parts, or indexing throws.
         Dim strArray() As String = e.HyperLink.Split(";"c)
         Dim GLTrans As frmRptGLTransactions
         ' Only history needs the year ID, and it uses a different constructor overload.
-        If strBalanceType = "History" Then
-            GLTrans = New frmRptGLTransactions(strArray(0), strArray(1), OptionsForm.uidYearID, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strBalanceType, OptionsForm.nudExchange.Value)
+        If ShownYear = "History" Then
+            GLTrans = New frmRptGLTransactions(strArray(0), strArray(1), ShownYearID, ShownStart, ShownFinish, ShownYear, ShownExchange)
         Else
-            GLTrans = New frmRptGLTransactions(strArray(0), strArray(1), OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, strBalanceType, OptionsForm.nudExchange.Value, False)
+            GLTrans = New frmRptGLTransactions(strArray(0), strArray(1), ShownStart, ShownFinish, ShownYear, ShownExchange, False)
         End If
         GLTrans.Show(Me)
     End Sub
