@@ -37,6 +37,9 @@ Public Class frmRptPersonsPerf
     Private exportIsSummary As Boolean
     Private exportIsDetail As Boolean
     Private exportGroupCat As Boolean
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownGroupCat As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -828,6 +831,9 @@ Public Class frmRptPersonsPerf
 
                 Viewer1.LoadDocument(aReportDTA)
             End If
+            ShownStart = OptionsForm.dtpStart.Value
+            ShownFinish = OptionsForm.dtpFinish.Value
+            ShownGroupCat = OptionsForm.chkGroupCat.Checked
 
 
         Catch ex As Exception
@@ -1315,14 +1321,14 @@ Public Class frmRptPersonsPerf
         ' non-null test here identifies the displayed report. Summary reports open a new
         ' drill-down form for the clicked salesperson. Detail reports open the clicked document.
         If aReport IsNot Nothing Then
-            blnGroupCat = OptionsForm.chkGroupCat.Checked
+            blnGroupCat = ShownGroupCat
             strSalesName = e.HyperLink
-            dteStart = OptionsForm.dtpStart.Value
-            dteEnd = OptionsForm.dtpFinish.Value
+            dteStart = ShownStart
+            dteEnd = ShownFinish
             blnSPLineLevel = OptionsForm.optSPLineLevel.Checked
 
-            ' The new form takes the current period and grouping, so its export and page-header
-            ' logic follow blnGroupCat rather than this form's options.
+            ' The new form takes the period and grouping of the report on screen, so its export and
+            ' page-header logic follow blnGroupCat rather than this form's options.
             frmNewReport = New frmRptPersonsPerf(blnGroupCat, strSalesName, dteStart, dteEnd, blnSPLineLevel)
             frmNewReport.Show()
 
@@ -1344,10 +1350,10 @@ Public Class frmRptPersonsPerf
                 frmInv.LoadInv(e.HyperLink)
             End If
         ElseIf aReportG IsNot Nothing Then
-            blnGroupCat = OptionsForm.chkGroupCat.Checked
+            blnGroupCat = ShownGroupCat
             strSalesName = e.HyperLink
-            dteStart = OptionsForm.dtpStart.Value
-            dteEnd = OptionsForm.dtpFinish.Value
+            dteStart = ShownStart
+            dteEnd = ShownFinish
             blnSPLineLevel = OptionsForm.optSPLineLevel.Checked
 
             frmNewReport = New frmRptPersonsPerf(blnGroupCat, strSalesName, dteStart, dteEnd, blnSPLineLevel)
