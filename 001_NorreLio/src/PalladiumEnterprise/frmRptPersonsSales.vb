@@ -47,6 +47,15 @@ Public Class frmRptPersonsSales
     Public aReportExport As arPersonsSalesSum
     Public aReportDTExport As arPersonsSales
     Private exportIsSummary As Boolean
+    Private ShownAcctSets As Boolean
+    Private ShownAssets As Boolean
+    Private ShownItem As Boolean
+    Private ShownService As Boolean
+    Private ShownAllItems As Boolean
+    Private ShownStart As Date
+    Private ShownFinish As Date
+    Private ShownItems As List(Of String)
+    Private ShownSPLineLevel As Boolean
 
     Public Sub New()
 
@@ -339,6 +348,18 @@ Public Class frmRptPersonsSales
 
                 'load the report into the viewer
                 Viewer1.LoadDocument(aReport)
+                ShownAcctSets = OptionsForm.optAcctSets.Checked
+                ShownAssets = OptionsForm.optAssets.Checked
+                ShownItem = OptionsForm.optItem.Checked
+                ShownService = OptionsForm.optService.Checked
+                ShownAllItems = OptionsForm.optAll.Checked
+                ShownStart = OptionsForm.dtpStart.Value
+                ShownFinish = OptionsForm.dtpFinish.Value
+                ShownItems = New List(Of String)
+                For Each it As ListViewItem In OptionsForm.lvwItems.SelectedItems
+                    ShownItems.Add(it.Text)
+                Next
+                ShownSPLineLevel = OptionsForm.optSPLineLevel.Checked
 
             Else
                 'set up the report
@@ -736,21 +757,18 @@ Public Class frmRptPersonsSales
         ' drill-down report opens a document.
         If Not aReport Is Nothing Then
             'run the report again with this sales person only
-            blnAcctSets = OptionsForm.optAcctSets.Checked
-            blnAssets = OptionsForm.optAssets.Checked
-            blnItem = OptionsForm.optItem.Checked
-            blnService = OptionsForm.optService.Checked
-            blnAllItems = OptionsForm.optAll.Checked
+            blnAcctSets = ShownAcctSets
+            blnAssets = ShownAssets
+            blnItem = ShownItem
+            blnService = ShownService
+            blnAllItems = ShownAllItems
             ' On the summary report, the link text is the sales person name.
             strSalesPerson = e.HyperLink
-            dteStart = OptionsForm.dtpStart.Value
-            dteFinish = OptionsForm.dtpFinish.Value
-            strItems = New List(Of String)
-            blnSPLineLevel = OptionsForm.optSPLineLevel.Checked
-            ' Filter settings are read from the setup form as it stands at the time of the click.
-            For Each it As ListViewItem In OptionsForm.lvwItems.SelectedItems
-                strItems.Add(it.Text)
-            Next
+            dteStart = ShownStart
+            dteFinish = ShownFinish
+            ' Filter settings are those the report on screen was built from.
+            strItems = ShownItems
+            blnSPLineLevel = ShownSPLineLevel
 
             ' blnBuyout is passed as this form holds it; nothing here sets it from the setup form.
             Dim frm As New frmRptPersonsSales(blnAcctSets, blnAssets, blnItem, blnService, blnAllItems, strSalesPerson, dteStart, dteFinish, strItems, blnSPLineLevel, blnBuyout)
