@@ -10,6 +10,11 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmRptTrialBal
     Private OptionsForm As frmRptTrialBalSetup
     Private aReport As arTrialBal
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownAsAt As Boolean
+    Private ShownAsAtDate As Date
+    Private ShownExchange As Decimal
 
     Private Sub btnHome_Click(sender As System.Object, e As System.EventArgs) Handles btnHome.Click
         If mSystemVariables.MainForm.WindowState = FormWindowState.Minimized Then
@@ -275,6 +280,11 @@ Public Class frmRptTrialBal
 
             'set the report to the viewer for display
             Viewer1.LoadDocument(aReport)
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownAsAt = OptionsForm.optAsAt.Checked
+            ShownAsAtDate = OptionsForm.dtpAsAt.Value
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             ' After the error, the dialog reopens so the options can be changed. Cancelling it
@@ -328,36 +338,27 @@ Public Class frmRptTrialBal
     End Sub
 
     ''' <summary>
-    ''' OptionsForm is set only after a dialog OK, so links exist only once a report has been built
-    ''' from it.
+    ''' The Shown values are set only when a report is loaded, so links exist only once they hold
+    ''' the choices that report was built from.
     ''' </summary>
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim vType As String = ""
-        If OptionsForm.optCurrentYear.Checked Then
-            vType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            vType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            vType = "History"
-        End If
-
         'get the parameter
         Dim saParams() As String = e.HyperLink.Split(";"c)
         Dim aForm As frmRptGLTransactions
-        If vType <> "History" Then
-            If OptionsForm.optAsAt.Checked Then
+        If ShownYear <> "History" Then
+            If ShownAsAt Then
                 ' CDate(Nothing) passes Date.MinValue.
-                aForm = New frmRptGLTransactions(saParams(0), saParams(1), OptionsForm.dtpAsAt.Value, _
-                    CDate(Nothing), vType, OptionsForm.nudExchange.Value, False)
+                aForm = New frmRptGLTransactions(saParams(0), saParams(1), ShownAsAtDate, _
+                    CDate(Nothing), ShownYear, ShownExchange, False)
             Else
                 aForm = New frmRptGLTransactions(saParams(0), saParams(1), CDate(Nothing), CDate(Nothing), _
-                    vType, OptionsForm.nudExchange.Value, False)
+                    ShownYear, ShownExchange, False)
             End If
         Else
-            If OptionsForm.optAsAt.Checked Then
-                aForm = New frmRptGLTransactions(saParams(0), saParams(1), OptionsForm.uidYearID, OptionsForm.dtpAsAt.Value, CDate(Nothing), vType, OptionsForm.nudExchange.Value)
+            If ShownAsAt Then
+                aForm = New frmRptGLTransactions(saParams(0), saParams(1), ShownYearID, ShownAsAtDate, CDate(Nothing), ShownYear, ShownExchange)
             Else
-                aForm = New frmRptGLTransactions(saParams(0), saParams(1), OptionsForm.uidYearID, CDate(Nothing), CDate(Nothing), vType, OptionsForm.nudExchange.Value)
+                aForm = New frmRptGLTransactions(saParams(0), saParams(1), ShownYearID, CDate(Nothing), CDate(Nothing), ShownYear, ShownExchange)
             End If
         End If
         aForm.Show()
