@@ -7,6 +7,11 @@ Public Class frmRptTrialBalDept
 
     Private OptionsForm As frmRptTrialBalDeptSet
     Private aReport As arTrialBalDept
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownAsAt As Boolean
+    Private ShownAsAtDate As Date
+    Private ShownExchange As Decimal
 
     Private Sub btnHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHome.Click
 
@@ -447,6 +452,11 @@ Public Class frmRptTrialBalDept
             End If
 
             Viewer1.LoadDocument(aReport)
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownAsAt = OptionsForm.optAsAt.Checked
+            ShownAsAtDate = OptionsForm.dtpAsAt.Value
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
 
@@ -510,36 +520,26 @@ Public Class frmRptTrialBalDept
 
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
 
-        Dim strYear As String = ""
-
-        If OptionsForm.optCurrentYear.Checked Then
-            strYear = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked Then
-            strYear = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            strYear = "History"
-        End If
-
         ' The link text is split on ';' and needs at least three parts. Only the part of the third
         ' before its first space is passed on.
         Dim l_strData() As String = e.HyperLink.Split(New Char() {";"c})
 
         ' Archived years use the overload that also takes uidYearID. Without As At, the midnight
         ' date literal (Date.MinValue) takes the place of the As At date.
-        If strYear <> "History" Then
-            If OptionsForm.optAsAt.Checked Then
-                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), OptionsForm.dtpAsAt.Value, #12:00:00 AM#, strYear, OptionsForm.nudExchange.Value, l_strData(2).Split(New Char() {" "c})(0))
+        If ShownYear <> "History" Then
+            If ShownAsAt Then
+                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), ShownAsAtDate, #12:00:00 AM#, ShownYear, ShownExchange, l_strData(2).Split(New Char() {" "c})(0))
                 frmRpt.Show()
             Else
-                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), #12:00:00 AM#, #12:00:00 AM#, strYear, OptionsForm.nudExchange.Value, l_strData(2).Split(New Char() {" "c})(0))
+                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), #12:00:00 AM#, #12:00:00 AM#, ShownYear, ShownExchange, l_strData(2).Split(New Char() {" "c})(0))
                 frmRpt.Show()
             End If
         Else
-            If OptionsForm.optAsAt.Checked Then
-                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), OptionsForm.uidYearID, OptionsForm.dtpAsAt.Value, #12:00:00 AM#, strYear, OptionsForm.nudExchange.Value, l_strData(2).Split(New Char() {" "c})(0))
+            If ShownAsAt Then
+                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), ShownYearID, ShownAsAtDate, #12:00:00 AM#, ShownYear, ShownExchange, l_strData(2).Split(New Char() {" "c})(0))
                 frmRpt.Show()
             Else
-                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), OptionsForm.uidYearID, #12:00:00 AM#, #12:00:00 AM#, strYear, OptionsForm.nudExchange.Value, l_strData(2).Split(New Char() {" "c})(0))
+                Dim frmRpt As New frmRptGeneralDpt(l_strData(0), l_strData(1), ShownYearID, #12:00:00 AM#, #12:00:00 AM#, ShownYear, ShownExchange, l_strData(2).Split(New Char() {" "c})(0))
                 frmRpt.Show()
             End If
         End If
