@@ -6,6 +6,11 @@ Public Class frmRptTrialBalMovement
     ''' </summary>
     Private OptionsForm As frmRptTrialBalMovementSetup
     Private aReport As arTrialBalMovement
+    Private ShownFrom As Date
+    Private ShownTo As Date
+    Private ShownYear As String
+    Private ShownYearID As Guid
+    Private ShownExchange As Decimal
 
     Private Sub btnHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHome.Click
         If MainForm.WindowState = FormWindowState.Minimized Then MainForm.WindowState = FormWindowState.Normal
@@ -197,6 +202,11 @@ Public Class frmRptTrialBalMovement
             End If
 
             Viewer1.LoadDocument(aReport)
+            ShownFrom = OptionsForm.dtpFrom.Value
+            ShownTo = OptionsForm.dtpTo.Value
+            ShownYear = If(OptionsForm.optCurrentYear.Checked, "Current", If(OptionsForm.optPreviousYear.Checked, "Previous", If(OptionsForm.optHistoryYear.Checked, "History", "")))
+            ShownYearID = OptionsForm.uidYearID
+            ShownExchange = OptionsForm.nudExchange.Value
 
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me)
@@ -241,24 +251,15 @@ Public Class frmRptTrialBalMovement
 
 
     Private Sub Viewer1_HyperLink(ByVal sender As Object, ByVal e As GrapeCity.ActiveReports.Viewer.Win.HyperLinkEventArgs) Handles Viewer1.HyperLink
-        Dim strType As String = ""
-        If OptionsForm.optCurrentYear.Checked = True Then
-            strType = "Current"
-        ElseIf OptionsForm.optPreviousYear.Checked = True Then
-            strType = "Previous"
-        ElseIf OptionsForm.optHistoryYear.Checked Then
-            strType = "History"
-        End If
-
         ' The hyperlink text is expected to hold at least two ';' separated parts. Fewer parts
         ' fail on index 1.
         Dim strDelimitedHyperLink() As String = e.HyperLink.Split(";"c)
         Dim GLTransactions As frmRptGLTransactions
         ' Archived years use the constructor that also takes the year ID.
-        If strType = "History" Then
-            GLTransactions = New frmRptGLTransactions(strDelimitedHyperLink(0), strDelimitedHyperLink(1), OptionsForm.uidYearID, OptionsForm.dtpFrom.Value, OptionsForm.dtpTo.Value, strType, OptionsForm.nudExchange.Value)
+        If ShownYear = "History" Then
+            GLTransactions = New frmRptGLTransactions(strDelimitedHyperLink(0), strDelimitedHyperLink(1), ShownYearID, ShownFrom, ShownTo, ShownYear, ShownExchange)
         Else
-            GLTransactions = New frmRptGLTransactions(strDelimitedHyperLink(0), strDelimitedHyperLink(1), OptionsForm.dtpFrom.Value, OptionsForm.dtpTo.Value, strType, OptionsForm.nudExchange.Value, False)
+            GLTransactions = New frmRptGLTransactions(strDelimitedHyperLink(0), strDelimitedHyperLink(1), ShownFrom, ShownTo, ShownYear, ShownExchange, False)
         End If
         GLTransactions.Show(Me)
 
