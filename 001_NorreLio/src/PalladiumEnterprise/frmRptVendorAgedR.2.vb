@@ -1767,6 +1767,18 @@ Partial Public Class frmRptVendorAgedR
                     End If
                 End If
             End If
+            ShownPeriod1 = CInt(OptionsForm.nudPeriod1.Value)
+            ShownPeriod2 = CInt(OptionsForm.nudPeriod2.Value)
+            ShownPeriod3 = CInt(OptionsForm.nudPeriod3.Value)
+            ShownDays = CInt(OptionsForm.nudDays.Value)
+            ShownCalcAge = OptionsForm.chkUseCalAge.Checked
+            ShownAsAt = OptionsForm.dtpAsAt.Value
+            ShownSummary = OptionsForm.optSummary.Checked
+            ShownShowDoc = OptionsForm.optShowDoc.Checked
+            ShownShowForeign = OptionsForm.chkShowForeign.Checked
+            ShownSortNumber = OptionsForm.optSortNumber.Checked
+            ShownTerm = OptionsForm.cboTerms.Text
+            ShownGroupByTerms = OptionsForm.chkGroupByTerms.Checked
 
         Catch ex As Exception
             ' Shows every failure, including the empty-report exception, and then presses btnRedo

@@ -10,7 +10,18 @@ Partial Public Class frmRptVendorAgedR
 #End Region
 
 #Region " Other Variables "
-
+    Private ShownPeriod1 As Integer
+    Private ShownPeriod2 As Integer
+    Private ShownPeriod3 As Integer
+    Private ShownDays As Integer
+    Private ShownCalcAge As Boolean
+    Private ShownAsAt As Date
+    Private ShownSummary As Boolean
+    Private ShownShowDoc As Boolean
+    Private ShownShowForeign As Boolean
+    Private ShownSortNumber As Boolean
+    Private ShownTerm As String
+    Private ShownGroupByTerms As Boolean
 #End Region
 
     Private Sub tsmEmail_Word_Click(sender As Object, e As EventArgs) Handles tsmEmail_Word.Click
@@ -122,20 +133,20 @@ Partial Public Class frmRptVendorAgedR
             blnDrillDown = True
             ' On the summary reports the link text is taken as the vendor to drill into.
             strVendorDD = e.HyperLink
-            intPeriod1DD = CInt(Me.OptionsForm.nudPeriod1.Value)
-            intPeriod2DD = CInt(Me.OptionsForm.nudPeriod2.Value)
-            intPeriod3DD = CInt(Me.OptionsForm.nudPeriod3.Value)
-            intDaysDD = CInt(Me.OptionsForm.nudDays.Value)
-            blnCalcAgeDD = Me.OptionsForm.chkUseCalAge.Checked
-            dtAsAtDD = Me.OptionsForm.dtpAsAt.Value
-            blnSummaryDD = Me.OptionsForm.optSummary.Checked
-            blnShowDocDD = Me.OptionsForm.optShowDoc.Checked
-            blnShowForeignDD = Me.OptionsForm.chkShowForeign.Checked
-            blnSortNumberDD = Me.OptionsForm.optSortNumber.Checked
+            intPeriod1DD = ShownPeriod1
+            intPeriod2DD = ShownPeriod2
+            intPeriod3DD = ShownPeriod3
+            intDaysDD = ShownDays
+            blnCalcAgeDD = ShownCalcAge
+            dtAsAtDD = ShownAsAt
+            blnSummaryDD = ShownSummary
+            blnShowDocDD = ShownShowDoc
+            blnShowForeignDD = ShownShowForeign
+            blnSortNumberDD = ShownSortNumber
             blnShowDueDD = Me.OptionsForm.optShowDue.Checked
-            strTermDD = Me.OptionsForm.cboTerms.Text
+            strTermDD = ShownTerm
             blnNewPagePerVendorDD = Me.OptionsForm.chkNewPagePerVendor.Checked
-            blnGroupByTermsDD = Me.OptionsForm.chkGroupByTerms.Checked
+            blnGroupByTermsDD = ShownGroupByTerms
 
             ' blnDrillDown is passed on as True, so the new window also skips OptionsForm when it
             ' exports to Excel.
