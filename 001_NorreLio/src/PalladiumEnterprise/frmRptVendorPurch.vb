@@ -32,8 +32,7 @@ Public Class frmRptVendorPurch
 #End Region
 
     ''' <summary>
-    ''' Kept after the first OK. Redo, the Excel export choice and drill-down dates all read their
-    ''' settings from it.
+    ''' Kept after the first OK. Redo and the Excel export choice read their settings from it.
     ''' </summary>
     Private OptionsForm As frmRptVendorPurchSetup
     Private aReport As arVendorPurchSummary
@@ -53,6 +52,8 @@ Public Class frmRptVendorPurch
     Private aReportExport As arVendorPurchSummary
     Private aReportDTExport As arVendorPurch
     Private exportIsSummary As Boolean = False
+    Private ShownStart As Date
+    Private ShownFinish As Date
 
     ''' <summary>
     ''' Errors during cleanup are ignored so the window always closes.
@@ -462,6 +463,8 @@ Public Class frmRptVendorPurch
                     aReport.DecimalPlaces.Value = PL_CurrencyDecimal
                     aReport.ReportFooter.Value = mSystemVariables.PL_ReportFooter
                     Viewer1.LoadDocument(aReport)
+                    ShownStart = OptionsForm.dtpStart.Value
+                    ShownFinish = OptionsForm.dtpFinish.Value
                 Else
                     Dim dsVendorPurch As New dsVendorPurch
                     Dim aRow As DataRow
@@ -757,9 +760,9 @@ Public Class frmRptVendorPurch
             Dim vendName As String = parts(0)
             Dim partNum As String = parts(1)
 
-            ' The dates are read from the setup form at click time and copied into the new window,
-            ' so later changes in the setup dialog do not affect a drill-down already open.
-            Dim VendorPurch As New frmRptVendorPurch(True, OptionsForm.dtpStart.Value, OptionsForm.dtpFinish.Value, vendName, partNum)
+            ' The dates are those of the report on screen and are copied into the new window, so
+            ' later changes in the setup dialog do not affect a drill-down already open.
+            Dim VendorPurch As New frmRptVendorPurch(True, ShownStart, ShownFinish, vendName, partNum)
             VendorPurch.Show()
         ElseIf Not IsNothing(aReportDT) Then
             Dim parts() As String = e.HyperLink.Split(";"c)
