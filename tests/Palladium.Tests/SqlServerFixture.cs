@@ -11,6 +11,9 @@ using System.Text;
 using System.Threading;
 using Xunit;
 
+// Mono can crash when several test threads load assemblies at once at start-up: the tests run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace Palladium.Tests
 {
     public sealed class SqlServerFixture : IDisposable
