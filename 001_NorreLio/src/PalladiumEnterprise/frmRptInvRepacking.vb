@@ -98,23 +98,23 @@ Public Class frmRptInvRepacking
             ' those documents, including lines for other items or categories.
             If OptionsForm.optItems.Checked Then
                 sqlString = "SELECT DISTINCT [strRepackDocID] FROM [tblInvRepackDocDT] " & _
-                            "WHERE strPartNumber IN (SELECT * FROM fnSplitStringAsTable(@SQstrPartNumber, ','))"
+                            "WHERE strPartNumber IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQstrPartNumber, ','))"
             ElseIf OptionsForm.optCategory.Checked Then
                 ' Only the first column is read below, so one document can appear once per
                 ' category; repeated IDs do not change the second query's result.
                 sqlString = "SELECT DISTINCT tblInvRepackDocDT.strRepackDocID, tblInv.strCategory " & _
                                             "FROM            tblInvRepackDocDT INNER JOIN " & _
                                                                      "tblInv ON tblInvRepackDocDT.strPartNumber = tblInv.strPartNumber " & _
-                                            "WHERE        (tblInv.strCategory IN (SELECT * FROM dbo.fnSplitStringAsTable(@SQstrPartNumber, ',')))"
+                                            "WHERE        (tblInv.strCategory IN (SELECT Replace(Value,'@;@',',') FROM dbo.fnSplitStringAsTable(@SQstrPartNumber, ',')))"
             Else
                 Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
             End If
             Dim itmlist As New List(Of String)
             For Each vItem As ListViewItem In OptionsForm.lvwItems.SelectedItems
-                itmlist.Add(vItem.Text)
+                itmlist.Add(vItem.Text.Replace(",", "@;@"))
             Next
-            ' Selections are passed as one comma-joined string; a selected value that itself
-            ' contains a comma is split into two values.
+            ' Selections are passed as one comma-joined string; a comma inside a value is sent as
+            ' "@;@" and restored after the split.
             cmd.Parameters.AddWithValue("@SQstrPartNumber", String.Join(",", itmlist.ToArray))
             cmd.CommandText = sqlString
 
@@ -165,6 +165,7 @@ Public Class frmRptInvRepacking
     Private Sub tsmEmail_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEmail_Excel.Click
         ' Excel output uses the separately formatted export report; PDF and Word use the document
         ' loaded in the viewer.
+        If aReportExport Is Nothing Then Return
         clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", PL_CurrentCompanyName, Me.Text), aReportExport.Document, True, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
@@ -178,6 +179,7 @@ Public Class frmRptInvRepacking
     End Sub
 
     Private Sub tsmExport_Excel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExport_Excel.Click
+        If aReportExport Is Nothing Then Return
         clExportReports.arSectionExportToExcel(String.Format("{0} - {1}", PL_CurrentCompanyName, Me.Text), aReportExport.Document, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
     End Sub
 
