@@ -294,13 +294,13 @@ Public Class frmRptInvSales
                         ' as 0. The three terms check the current, LY and Hist journal tables and
                         ' are OR'd, so a match in any one table keeps the row. A count of 0 in all
                         ' three drops it.
-                        SQLcommand += " AND (CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'CN-' THEN " + _
+                        SQLcommand += " AND (CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'CN-' THEN " + _
                                      "ISNULL((SELECT COUNT(ISNULL(intDept,0)) FROM tblJournalEnt INNER JOIN tblJournal ON tblJournalEnt.lngJourID = tblJournal.lngJourID WHERE tblJournal.dteJournalDate = tblInvoiceDoc.dteJournalDate AND tblJournal.lngJourID = tblInvoiceDoc.lngJourID AND tblJournal.strSource = tblInvoiceDoc.strInvDocID AND ISNULL(tblJournalEnt.intDept,0) IN (SELECT * FROM fnSplitStringAsTable(@SQintDept,','))),0) " + _
                                      "ELSE 1 END > 0 " + _
-                                     "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'CN-' THEN " + _
+                                     "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'CN-' THEN " + _
                                      "ISNULL((SELECT COUNT(ISNULL(intDept,0)) FROM tblJournalEntLY INNER JOIN tblJournalLY ON tblJournalEntLY.lngJourID = tblJournalLY.lngJourID WHERE tblJournalLY.dteJournalDate = tblInvoiceDoc.dteJournalDate AND tblJournalLY.lngJourID = tblInvoiceDoc.lngJourID AND tblJournalLY.strSource = tblInvoiceDoc.strInvDocID AND ISNULL(tblJournalEntLY.intDept,0) IN (SELECT * FROM fnSplitStringAsTable(@SQintDept,','))),0) " + _
                                      "ELSE 1 END > 0 " + _
-                                     "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'CN-' THEN " + _
+                                     "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'CN-' THEN " + _
                                      "ISNULL((SELECT COUNT(ISNULL(intDept,0)) FROM tblJournalEntHist INNER JOIN tblJournalHist ON tblJournalEntHist.lngJourID = tblJournalHist.lngJourID WHERE tblJournalHist.dteJournalDate = tblInvoiceDoc.dteJournalDate AND tblJournalHist.lngJourID = tblInvoiceDoc.lngJourID AND tblJournalHist.strSource = tblInvoiceDoc.strInvDocID AND ISNULL(tblJournalEntHist.intDept,0) IN (SELECT * FROM fnSplitStringAsTable(@SQintDept,','))),0) " + _
                                      "ELSE 1 END > 0)"
                         Dim subList3 As New List(Of String)
@@ -579,13 +579,13 @@ Public Class frmRptInvSales
                         SQLcommand3 += " AND  ISNULL(tblInvoiceDoc.intDept,0) in (SELECT Data FROM dbo.Split(@SQintDept,','))"
                         ' Same department filter as the summary query. Both copies must be changed
                         ' together.
-                        SQLcommand3 += " AND (CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'CN-' THEN " + _
+                        SQLcommand3 += " AND (CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'CN-' THEN " + _
                                     "ISNULL((SELECT COUNT(ISNULL(intDept,0)) FROM tblJournalEnt INNER JOIN tblJournal ON tblJournalEnt.lngJourID = tblJournal.lngJourID WHERE tblJournal.dteJournalDate = tblInvoiceDoc.dteJournalDate AND tblJournal.lngJourID = tblInvoiceDoc.lngJourID AND tblJournal.strSource = tblInvoiceDoc.strInvDocID AND ISNULL(tblJournalEnt.intDept,0) IN (SELECT * FROM fnSplitStringAsTable(@SQintDept,','))),0) " + _
                                     "ELSE 1 END > 0 " + _
-                                    "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'CN-' THEN " + _
+                                    "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'CN-' THEN " + _
                                     "ISNULL((SELECT COUNT(ISNULL(intDept,0)) FROM tblJournalEntLY INNER JOIN tblJournalLY ON tblJournalEntLY.lngJourID = tblJournalLY.lngJourID WHERE tblJournalLY.dteJournalDate = tblInvoiceDoc.dteJournalDate AND tblJournalLY.lngJourID = tblInvoiceDoc.lngJourID AND tblJournalLY.strSource = tblInvoiceDoc.strInvDocID AND ISNULL(tblJournalEntLY.intDept,0) IN (SELECT * FROM fnSplitStringAsTable(@SQintDept,','))),0) " + _
                                     "ELSE 1 END > 0 " + _
-                                    "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,0,3) = 'CN-' THEN " + _
+                                    "OR CASE WHEN SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'IN-' OR SUBSTRING(tblInvoiceDoc.strInvDocID,1,3) = 'CN-' THEN " + _
                                     "ISNULL((SELECT COUNT(ISNULL(intDept,0)) FROM tblJournalEntHist INNER JOIN tblJournalHist ON tblJournalEntHist.lngJourID = tblJournalHist.lngJourID WHERE tblJournalHist.dteJournalDate = tblInvoiceDoc.dteJournalDate AND tblJournalHist.lngJourID = tblInvoiceDoc.lngJourID AND tblJournalHist.strSource = tblInvoiceDoc.strInvDocID AND ISNULL(tblJournalEntHist.intDept,0) IN (SELECT * FROM fnSplitStringAsTable(@SQintDept,','))),0) " + _
                                     "ELSE 1 END > 0)"
                         Dim subList3 As New List(Of String)
