@@ -60,11 +60,11 @@ Public Class frmRptInvSalesSetup
     End Sub
 
     ''' <summary>
-    ''' Only Items, Services and All mirror the checkbox into the display options here; the list is
+    ''' Only Items, Services, Buyouts and All mirror the checkbox into the display options here; the list is
     ''' refreshed in every case.
     ''' </summary>
     Private Sub chkInactiveItems_CheckedChanged(sender As Object, e As EventArgs) Handles chkInactiveItems.CheckedChanged
-        If optItems.Checked = True Or optService.Checked = True Or optAll.Checked = True Then
+        If optItems.Checked = True Or optService.Checked = True Or optBuyout.Checked = True Or optAll.Checked = True Then
             optAllItems.Checked = chkInactiveItems.Checked
             optActiveItems.Checked = Not chkInactiveItems.Checked
         End If
@@ -293,6 +293,10 @@ Public Class frmRptInvSalesSetup
     End Sub
 
     Private Sub lvwItems_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lvwItems.SelectedIndexChanged
+        GoodToGo()
+    End Sub
+
+    Private Sub lvwWD_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lvwWD.SelectedIndexChanged
         GoodToGo()
     End Sub
 
