@@ -124,6 +124,7 @@ Public Class frmRptInvSegMovement
             Dim total As Decimal = 0
             Dim itemnum As String = ""
             Dim strSQLDT As String
+            Dim blnCustFilter As Boolean = False
 
             'Reset report object
             aReport = New arInvSegMovement
@@ -139,13 +140,14 @@ Public Class frmRptInvSegMovement
             strSQLDT = "SELECT tblInvTrackingDT.strPartNumber, tblInvTrackingDT.decQty, tblInvTracking.intModule, tblInvTracking.dteJournalDate, tblInvTrackingDT.decOnHand, tblInvTrackingDT.decNewOnHand, ISNULL(tblCustomers.strCustDesc, ''), tblInvTracking.strSource AS OderbyCol FROM tblInvTracking INNER JOIN tblInvTrackingDT ON tblInvTracking.lngInvTrackID = tblInvTrackingDT.lngInvTrackID INNER JOIN tblInv ON tblInv.strPartNumber = tblInvTrackingDT.strPartNumber LEFT JOIN tblCustomers ON tblCustomers.strCustName = tblInvTracking.strComment AND tblInvTracking.intModule IN (2, 8)"
 
             ' The customer conditions below are appended straight after "intModule IN (2, 8)", so
-            ' they extend the LEFT JOIN's ON clause. They only decide whether a customer
-            ' description is attached; tracking rows for other customers are still returned, with
-            ' an empty description.
+            ' they extend the LEFT JOIN's ON clause. A customer that fails them gets no match, and
+            ' when a customer filter applies the WHERE clause drops the movement rows whose comment
+            ' names such a customer. Rows whose comment names no customer are kept.
             With OptionsForm
 
                 'Check if the customer selected is all
                 If .lvwNames.Items.Count <> .lvwNames.SelectedItems.Count Then
+                    blnCustFilter = True
 
                     'Specific Customer selected
                     strSQLDT += " AND tblCustomers.strCustName IN (SELECT strCustName FROM tblCustomers WHERE (tblCustomers.strCustName IN (SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable(@SQCustName, ','))))"
@@ -183,6 +185,7 @@ Public Class frmRptInvSegMovement
                     End If
 
                     If mSystemVariables.MainForm.blnBPToolsMode = False Then
+                        blnCustFilter = True
                         If (.chkInactive.Checked = False) Then
                             ' With inactive customers included, no WHERE was opened above, so the
                             ' permission clause has to start one.
@@ -340,7 +343,7 @@ Public Class frmRptInvSegMovement
 
                     If lstSelectedItemNumSegment4.ToArray.Length > 0 Then
 
-                        strSQLDT += " INNER JOIN tblInv T4 ON tblInvTrackingDT.strPartNumber = T4.strPartNumber AND T4.strItemSegment4 IN (SELECT strItemSegment4 FROM tblInv WHERE (T3.strItemSegment4 IN (SELECT * FROM fnSplitStringAsTable(@SQItemSegment4, ','))))"
+                        strSQLDT += " INNER JOIN tblInv T4 ON tblInvTrackingDT.strPartNumber = T4.strPartNumber AND T4.strItemSegment4 IN (SELECT strItemSegment4 FROM tblInv WHERE (T4.strItemSegment4 IN (SELECT * FROM fnSplitStringAsTable(@SQItemSegment4, ','))))"
 
                         If OptionsForm.optBuyoutItems.Checked Then
                             strSQLDT += " AND T4.intType = 11"
@@ -369,7 +372,9 @@ Public Class frmRptInvSegMovement
             ' BETWEEN includes both ends. DateTimePicker values carry a time of day, so that time
             ' is part of the bounds. The unaliased tblInv join is what bitItemNumConvUsed filters
             ' on.
-            strSQLDT += " WHERE (tblInvTracking.dteJournalDate BETWEEN @SQStart AND @SQEnd) AND tblInv.bitItemNumConvUsed = 1 ORDER BY  tblInvTrackingDT.strPartNumber"
+            strSQLDT += " WHERE (tblInvTracking.dteJournalDate BETWEEN @SQStart AND @SQEnd) AND tblInv.bitItemNumConvUsed = 1"
+            If blnCustFilter Then strSQLDT += " AND (tblInvTracking.intModule NOT IN (2, 8) OR tblCustomers.strCustName IS NOT NULL OR NOT EXISTS (SELECT 1 FROM tblCustomers C WHERE C.strCustName = tblInvTracking.strComment))"
+            strSQLDT += " ORDER BY  tblInvTrackingDT.strPartNumber"
             'Get data
             cmdDT.CommandText = strSQLDT
             'Add search dates
