@@ -118,10 +118,10 @@ Public Class frmRptInvSegSalesSetup
 
             Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader
                 Do While dr.Read
-                    ' A null name or description makes CStr throw. The Catch then empties the
+                    ' A null name makes CStr throw. The Catch then empties the
                     ' whole list and shows the error.
                     Dim lvi As ListViewItem = lvwNames.Items.Add(CStr(dr(0)))
-                    lvi.SubItems.Add(CStr(dr(1)))
+                    lvi.SubItems.Add(dr(1).ToString())
                 Loop
                 dr.Close()
             End Using
@@ -140,10 +140,10 @@ Public Class frmRptInvSegSalesSetup
                             dr.Read()
 
                             ' An empty segment name keeps the existing caption.
-                            If Len(CStr(dr(0))) > 0 Then gbSegment1.Text = CStr(dr(0))
-                            If Len(CStr(dr(1))) > 0 Then gbSegment2.Text = CStr(dr(1))
-                            If Len(CStr(dr(2))) > 0 Then gbSegment3.Text = CStr(dr(2))
-                            If Len(CStr(dr(3))) > 0 Then gbSegment4.Text = CStr(dr(3))
+                            If Len(dr(0).ToString()) > 0 Then gbSegment1.Text = dr(0).ToString()
+                            If Len(dr(1).ToString()) > 0 Then gbSegment2.Text = dr(1).ToString()
+                            If Len(dr(2).ToString()) > 0 Then gbSegment3.Text = dr(2).ToString()
+                            If Len(dr(3).ToString()) > 0 Then gbSegment4.Text = dr(3).ToString()
                         End If
                         dr.Close()
                     End Using
@@ -623,9 +623,8 @@ Public Class frmRptInvSegSalesSetup
             cmdAllSegment2.Enabled = False
             cmdAllSegment3.Enabled = False
             cmdAllSegment4.Enabled = False
-            ' chkInactive is also switched here, so its enabled state follows whichever of optAll
-            ' or optAllItems changed last.
-            chkInactive.Enabled = False
+            ' chkInactive is also set here, but its enabled state follows optAll only.
+            chkInactive.Enabled = Not optAll.Checked
             chkInactiveSeg1.Enabled = False
             chkInactiveSeg2.Enabled = False
             chkInactiveSeg3.Enabled = False
@@ -643,7 +642,7 @@ Public Class frmRptInvSegSalesSetup
             cmdAllSegment2.Enabled = True
             cmdAllSegment3.Enabled = True
             cmdAllSegment4.Enabled = True
-            chkInactive.Enabled = True
+            chkInactive.Enabled = Not optAll.Checked
             chkInactiveSeg1.Enabled = True
             chkInactiveSeg2.Enabled = True
             chkInactiveSeg3.Enabled = True
