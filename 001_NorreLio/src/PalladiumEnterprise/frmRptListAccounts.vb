@@ -44,6 +44,8 @@ Public Class frmRptListAccounts
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            frmReportViewer.Dispose()
+            ultraList.Dispose()
             ' The dialog still returns OK after an error.
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
@@ -60,6 +62,8 @@ Public Class frmRptListAccounts
         ' The viewer is shown only after the connection is closed, because the report holds a
         ' merged copy of the rows.
         frmReportViewer.ShowDialog(Me)
+        frmReportViewer.Dispose()
+        ultraList.Dispose()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
