@@ -136,6 +136,11 @@ Public Class frmRptListInvServ
                 cmd.Parameters.AddWithValue("@SQPartNumber", String.Join(",", listItems.ToArray()))
             End If
 
+            If (optAcctSets.Checked = True Or optAssets.Checked = True) And MainForm.blnBPToolsMode = False Then
+                strQu1 &= " AND tblInv.strCategory IN (SELECT tblInvCat.strCategory FROM tblInvCat LEFT JOIN tblInvCatSec ON tblInvCat.strCategory = tblInvCatSec.strCategory WHERE ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) = 0 OR (ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) > 0 AND tblInvCatSec.strUserName = @SQUserName))"
+                cmd.Parameters.AddWithValue("@SQUserName", PL_oCurrentUser.UserName)
+            End If
+
             ' These clauses start with AND. They rely on one filter branch above having added a
             ' WHERE, and Load always leaves a filter option checked.
             If optActiveItems.Checked = True Then
