@@ -129,6 +129,8 @@ Public Class frmRptListSalesPersonsSetup
 
             Me.Close()
 
+            frmPreview.Dispose()
+
             Exit Sub
 
         Finally
@@ -169,6 +171,8 @@ Public Class frmRptListSalesPersonsSetup
             Me.Close()
 
         End If
+
+        frmPreview.Dispose()
 
     End Sub
 
@@ -266,14 +270,14 @@ Public Class frmRptListSalesPersonsSetup
 
             End Using
 
-            lvSalesPersons.EndUpdate()
-
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
 
             Exit Sub
 
         Finally
+
+            lvSalesPersons.EndUpdate()
 
             Try
                 If cn.State <> ConnectionState.Closed Then
