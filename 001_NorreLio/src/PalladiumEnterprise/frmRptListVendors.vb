@@ -103,6 +103,7 @@ Public Class frmRptListVendors
 
         Catch Ex As Exception
             mSystemVariables.ErrorDialog.Show(Ex, Me, False)
+            vForm.Dispose()
             Exit Sub
         Finally
             Try
@@ -115,6 +116,7 @@ Public Class frmRptListVendors
         End Try
 
         vForm.ShowDialog(Me)
+        vForm.Dispose()
 
         Try
             GC.WaitForPendingFinalizers()
