@@ -66,6 +66,7 @@ Public Class frmRptManBOM
         End If
         Try
             ' The previous report is closed before RefreshForm builds a new one in the same field.
+            CrystalReportViewer1.ReportSource = Nothing
             If cReport IsNot Nothing Then cReport.Close()
             If cReportSum IsNot Nothing Then cReportSum.Close()
             GC.WaitForPendingFinalizers()
