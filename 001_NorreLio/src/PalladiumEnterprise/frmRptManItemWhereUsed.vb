@@ -52,6 +52,7 @@ Public Class frmRptManItemWhereUsed
         Else
             Try
                 ' The previous report document is released before a new one is built.
+                CrystalReportViewer1.ReportSource = Nothing
                 If Me.cReport IsNot Nothing Then Me.cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
