@@ -987,7 +987,7 @@ Public Class frmRptManMRP
                                 ' unit. For example, dReq 6 against a top batch of 10 at last
                                 ' price 2.50 gives 1.50. A moving average of 2.40 gives 1.44, and
                                 ' 5.76 for a requested quantity of 4.
-                                decLRCAmount += Math.Round(IIf(IsDBNull(drv(10)) = True, 0, CDec(dReq * drv(10))) / IIf(IsDBNull(originalRow(2)), 0, CDec(originalRow(2))), 2)
+                                decLRCAmount += Math.Round(If(IsDBNull(drv(10)), 0D, CDec(dReq * drv(10))) / IIf(IsDBNull(originalRow(2)), 0, CDec(originalRow(2))), 2)
                                 decMACAmount += Math.Round(IIf(IsDBNull(dReq), 0, dReq) / IIf(IsDBNull(originalRow(2)), 0, CDec(originalRow(2))) * IIf(IsDBNull(drv(11)), 0, CDec(drv(11))), 2)
                                 decMACAmountReq += Math.Round(IIf(IsDBNull(dReq), 0, dReq) / IIf(IsDBNull(originalRow(2)), 0, CDec(originalRow(2))) * IIf(IsDBNull(drv(11)), 0, CDec(drv(11))) * decReqQty, 2)
                             Else
@@ -1055,8 +1055,8 @@ Public Class frmRptManMRP
             Next
 
         Catch ex As Exception
-            ErrorDialog.Show(ex, Me, False)
-            btnRedo.PerformClick()
+            ' The error goes back to RefreshForm, whose Catch shows it and reopens the setup.
+            Throw
 
         Finally
             Try
