@@ -38,6 +38,7 @@ Public Class frmRptManProdVariance
             If Not (aReport Is Nothing) Then
                 aReport = Nothing
             End If
+            If OptionsForm IsNot Nothing Then OptionsForm.Dispose()
             'Dispose the viewer to try and clear anything still remaining in memory
             Viewer1.Dispose()
             GC.WaitForPendingFinalizers()
@@ -71,6 +72,7 @@ Public Class frmRptManProdVariance
         End If
         'show the setup form then check the result to determine next steps
         If OpForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+            If OpForm IsNot OptionsForm Then OpForm.Dispose()
             'if the setup was cancelled and there is no report to show then close the form
             If OptionsForm Is Nothing Or Viewer1.Document.Pages.Count = 0 Then Me.Close()
         Else
