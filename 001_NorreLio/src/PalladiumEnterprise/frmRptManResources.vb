@@ -60,6 +60,7 @@ Public Class frmRptManResources
 			'Release Report from MEMORY
 			Try
 				'Release Report from MEMORY
+				CrystalReportViewer1.ReportSource = Nothing
 				If cReport IsNot Nothing Then cReport.Close()
 				GC.WaitForPendingFinalizers()
 				GC.Collect()
