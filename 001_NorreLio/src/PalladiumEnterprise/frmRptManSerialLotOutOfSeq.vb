@@ -70,6 +70,7 @@ Public Class frmRptManSerialLotOutOfSeq
             Try
                 If cReport IsNot Nothing Then
                     ' The previous report document is closed before a new one replaces it.
+                    CrystalReportViewer1.ReportSource = Nothing
                     cReport.Close()
                 End If
                 System.GC.WaitForPendingFinalizers()
