@@ -187,14 +187,15 @@ Public Class frmRptManWIP
                     If StrComp(pItem.SubItems.Item(1).Text, "<<No " & mSystemVariables.PL_NameCustomer & ">>", CompareMethod.Text) = 0 Then
                         CustList.Add(pItem.SubItems.Item(1).Text)
                     Else
-                        CustList.Add(pItem.Text)
+                        CustList.Add(pItem.Text.Replace(",", "@;@"))
                     End If
                 Next
                 ' ISNULL turns a missing customer name into the same "<<No ...>>" text the list
                 ' adds, so picking that row matches jobs with no customer. Quotes in the customer
-                ' label are doubled so the SQL literal stays closed.
+                ' label are doubled so the SQL literal stays closed. A comma inside a name is sent as
+                ' "@;@" and restored after the split.
                 strCommand = strCommand & " AND (ISNULL(tblManJob.strCustName, '<<No " & Replace(mSystemVariables.PL_NameCustomer, "'", "''") & ">>') IN " & _
-                    "(SELECT * FROM fnSplitStringAsTable('" & Replace(String.Join(",", CustList.ToArray), "'", "''") & "', ',')))"
+                    "(SELECT Replace(Value,'@;@',',') FROM fnSplitStringAsTable('" & Replace(String.Join(",", CustList.ToArray), "'", "''") & "', ',')))"
                 'Work Centre
                 Dim WCList As New List(Of String)
                 For Each pItem As ListViewItem In .lvwWC.SelectedItems
