@@ -97,7 +97,7 @@ Public Class frmRptMatrixTypeChange
 
 
             ' Each selected type adds one OR term and one parameter named after its list index, so
-            ' parameter names stay unique. With no selection no WHERE is added and every matrix
+            ' parameter names stay unique. With no selection no type term is added and every matrix
             ' type is listed.
             For Each lviItem As ListViewItem In OptionsForm.lvwMatrixTypes.SelectedItems
                 If intCriteriaCount = 0 Then strSelect += " WHERE ("
@@ -109,8 +109,13 @@ Public Class frmRptMatrixTypeChange
                 ' Drops the trailing " OR " (4 characters), so "(... = @SQstrMatrixType0 OR "
                 ' becomes "(... = @SQstrMatrixType0" before the closing bracket is added.
                 strSelect = Mid(strSelect, 1, Len(strSelect) - 4)
-                strSelect += ") "
+                strSelect += ") AND "
+            Else
+                strSelect += " WHERE "
             End If
+            strSelect += "TDT.dteUpdatedDate >= @SQdteStart AND TDT.dteUpdatedDate < @SQdteFinish "
+            cmd.Parameters.AddWithValue("@SQdteStart", OptionsForm.dtpStart.Value.Date)
+            cmd.Parameters.AddWithValue("@SQdteFinish", OptionsForm.dtpFinish.Value.Date.AddDays(1))
 
             'Order By
             strSelect += " ORDER BY TDT.strMatrixType, TYP.dteStartDate, TDT.lngTrackID"

@@ -19,7 +19,7 @@ Public Class frmRptMatrixTypeChangeSetup
                 cn.Open()
             End If
 
-            Dim cmdGetDates As New SqlCommand("SELECT MIN(dteUpdatedDate), MAX(dteUpdatedDate) FROM tblInvPriceTracking", cn)
+            Dim cmdGetDates As New SqlCommand("SELECT MIN(dteUpdatedDate), MAX(dteUpdatedDate) FROM tblTradeDiscTracking", cn)
             Try
                 Using rdrGetDates As SqlDataReader = cmdGetDates.ExecuteReader
 
