@@ -162,10 +162,9 @@ Public Class frmRptOpenQU
                     ' compares the foreign-currency total when bitIsForeign is set.
                     If OptionsForm.cboFilterOperator.SelectedIndex <> 0 Then
                         If OptionsForm.optSPLineLevel.Checked = True Then
-                            ' At line level the amount test is in WHERE and runs before GROUP BY.
-                            ' Each line is tested on its own, so the summed totals cover only the
-                            ' lines that passed.
-                            strSQL = strSQL & "AND (CASE WHEN tblOrderDoc.bitIsForeign = 0 THEN (tblOrderDocDT.decLineTotExc + tblOrderDocDT.decLineTaxAmt) ELSE (tblOrderDocDT.decLineTotExcF + tblOrderDocDT.decLineTaxAmtF) END"
+                            ' At line level the amount test uses the quote's header total, so a
+                            ' quote passes or fails as a whole and all its lines are summed.
+                            strSQL = strSQL & "AND (CASE WHEN tblOrderDoc.bitIsForeign = 0 THEN tblOrderDoc.decTotal ELSE tblOrderDoc.decTotalF END"
                         Else
                             strSQL = strSQL & "AND (CASE WHEN bitIsForeign = 0 THEN decTotal ELSE decTotalF END"
                         End If
@@ -219,7 +218,7 @@ Public Class frmRptOpenQU
                     strSQL = strSQL & ") "
                     If OptionsForm.cboFilterOperator.SelectedIndex <> 0 Then
                         If OptionsForm.optSPLineLevel.Checked = True Then
-                            strSQL = strSQL & "AND (CASE WHEN tblOrderDocQ.bitIsForeign = 0 THEN (tblOrderDocQDT.decLineTotExc + tblOrderDocQDT.decLineTaxAmt) ELSE (tblOrderDocQDT.decLineTotExcF + tblOrderDocQDT.decLineTaxAmtF) END"
+                            strSQL = strSQL & "AND (CASE WHEN tblOrderDocQ.bitIsForeign = 0 THEN tblOrderDocQ.decTotal ELSE tblOrderDocQ.decTotalF END"
                         Else
                             strSQL = strSQL & "AND (CASE WHEN bitIsForeign = 0 THEN decTotal ELSE decTotalF END"
                         End If
@@ -274,7 +273,7 @@ Public Class frmRptOpenQU
                     strSQL = strSQL & ") "
                     If OptionsForm.cboFilterOperator.SelectedIndex <> 0 Then
                         If OptionsForm.optSPLineLevel.Checked = True Then
-                            strSQL = strSQL & "AND (CASE WHEN tblOrderDoc.bitIsForeign = 0 THEN (tblOrderDocDT.decLineTotExc + tblOrderDocDT.decLineTaxAmt) ELSE (tblOrderDocDT.decLineTotExcF + tblOrderDocDT.decLineTaxAmtF) END"
+                            strSQL = strSQL & "AND (CASE WHEN tblOrderDoc.bitIsForeign = 0 THEN tblOrderDoc.decTotal ELSE tblOrderDoc.decTotalF END"
                         Else
                             strSQL = strSQL & "AND (CASE WHEN bitIsForeign = 0 THEN decTotal ELSE decTotalF END"
                         End If
@@ -326,7 +325,7 @@ Public Class frmRptOpenQU
                     strSQL = strSQL & ") "
                     If OptionsForm.cboFilterOperator.SelectedIndex <> 0 Then
                         If OptionsForm.optSPLineLevel.Checked = True Then
-                            strSQL = strSQL & "AND (CASE WHEN tblOrderDocQ.bitIsForeign = 0 THEN (tblOrderDocQDT.decLineTotExc + tblOrderDocQDT.decLineTaxAmt) ELSE (tblOrderDocQDT.decLineTotExcF + tblOrderDocQDT.decLineTaxAmtF) END"
+                            strSQL = strSQL & "AND (CASE WHEN tblOrderDocQ.bitIsForeign = 0 THEN tblOrderDocQ.decTotal ELSE tblOrderDocQ.decTotalF END"
                         Else
                             strSQL = strSQL & "AND (CASE WHEN bitIsForeign = 0 THEN decTotal ELSE decTotalF END"
                         End If
