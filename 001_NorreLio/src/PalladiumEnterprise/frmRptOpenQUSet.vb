@@ -236,6 +236,7 @@ Public Class frmRptOpenQUSet
                     strSearch &= "strCustName = @SQCustomera" & lviItem.Index & " OR "
                     cmdFilterSP.Parameters.AddWithValue("@SQCustomera" & lviItem.Index, lviItem.Text)
                 Next
+                If lvwNames.SelectedItems.Count = 0 Then strSearch &= "1 = 1 OR "
                 ' Removes the trailing " OR " (4 characters). For indexes 3 and 7, the result is
                 ' "strCustName = @SQCustomera3 OR strCustName = @SQCustomera7".
                 strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
@@ -248,6 +249,7 @@ Public Class frmRptOpenQUSet
                     strSearch &= "strCustName = @SQCustomerb" & lviItem.Index & " OR "
                     cmdFilterSP.Parameters.AddWithValue("@SQCustomerb" & lviItem.Index, lviItem.Text)
                 Next
+                If lvwNames.SelectedItems.Count = 0 Then strSearch &= "1 = 1 OR "
                 strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
                 If optSPLineLevel.Checked Then
                     strSearch &= ") ORDER BY strSalesName"
@@ -264,6 +266,7 @@ Public Class frmRptOpenQUSet
                     strSearch &= "strCustName = @SQCustomer" & lviItem.Index & " OR "
                     cmdFilterSP.Parameters.AddWithValue("@SQCustomer" & lviItem.Index, lviItem.Text)
                 Next
+                If lvwNames.SelectedItems.Count = 0 Then strSearch &= "1 = 1 OR "
                 strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
                 If optSPLineLevel.Checked Then
                     strSearch &= ") ORDER BY strSalesName"
@@ -280,6 +283,7 @@ Public Class frmRptOpenQUSet
                     strSearch &= "strCustName = @SQCustomer" & lviItem.Index & " OR "
                     cmdFilterSP.Parameters.AddWithValue("@SQCustomer" & lviItem.Index, lviItem.Text)
                 Next
+                If lvwNames.SelectedItems.Count = 0 Then strSearch &= "1 = 1 OR "
                 strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
                 If optSPLineLevel.Checked Then
                     strSearch &= ") ORDER BY strSalesName"
@@ -302,6 +306,7 @@ Public Class frmRptOpenQUSet
                 sdr.Close()
             End Using
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             lvwSalesPersons.EndUpdate()
             Try
@@ -343,9 +348,9 @@ Public Class frmRptOpenQUSet
                 Dim strSearch As String = ""
                 If optAll.Checked Then
                     If optSPLineLevel.Checked Then
-                        strSearch = "SELECT strCustName, strCustDesc FROM tblCustomers WHERE strCustName IN (SELECT DISTINCT tblOrderDoc.strCustName FROM tblOrderDoc INNER JOIN tblOrderDocDT ON tblOrderDoc.strOrdDocID = tblOrderDocDT.strOrdDocID WHERE tblOrderDoc.intDocType = 2 AND tblOrderDoc.bitCleared = 0 AND "
+                        strSearch = "SELECT strCustName, strCustDesc FROM tblCustomers WHERE (strCustName IN (SELECT DISTINCT tblOrderDoc.strCustName FROM tblOrderDoc INNER JOIN tblOrderDocDT ON tblOrderDoc.strOrdDocID = tblOrderDocDT.strOrdDocID WHERE tblOrderDoc.intDocType = 2 AND tblOrderDoc.bitCleared = 0 AND "
                     Else
-                        strSearch = "SELECT strCustName, strCustDesc FROM tblCustomers WHERE strCustName IN (SELECT DISTINCT strCustName FROM tblOrderDoc WHERE intDocType = 2 AND bitCleared = 0 AND "
+                        strSearch = "SELECT strCustName, strCustDesc FROM tblCustomers WHERE (strCustName IN (SELECT DISTINCT strCustName FROM tblOrderDoc WHERE intDocType = 2 AND bitCleared = 0 AND "
                     End If
                     ' Matches on the same ISNULL expression used to build the list, so choosing
                     ' '<< No Sales Person >>' finds documents whose sales name is NULL.
@@ -374,7 +379,7 @@ Public Class frmRptOpenQUSet
                     strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
                     ' This list is sorted by description, whereas RefreshForm sorts customers by
                     ' name.
-                    strSearch &= ") ORDER BY strCustDesc"
+                    strSearch &= "))"
                 ElseIf optQuotes.Checked Then
                     If optSPLineLevel.Checked Then
                         strSearch = "SELECT strCustName, strCustDesc FROM tblCustomers WHERE strCustName IN (SELECT DISTINCT tblOrderDoc.strCustName FROM tblOrderDoc INNER JOIN tblOrderDocDT ON tblOrderDoc.strOrdDocID = tblOrderDocDT.strOrdDocID WHERE tblOrderDoc.intDocType = 2 AND tblOrderDoc.bitCleared = 0 AND "
@@ -390,7 +395,7 @@ Public Class frmRptOpenQUSet
                         cmdFilterCS.Parameters.AddWithValue("@SQstrSalesName" & lviItem.Index, lviItem.Text)
                     Next
                     strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
-                    strSearch &= ") ORDER BY strCustDesc"
+                    strSearch &= ")"
                 ElseIf optQuotesFreehand.Checked Then
                     If optSPLineLevel.Checked Then
                         strSearch = "SELECT strCustName, strCustDesc FROM tblCustomers WHERE strCustName IN (SELECT DISTINCT tblOrderDocQ.strCustName FROM tblOrderDocQ INNER JOIN tblOrderDocQDT ON tblOrderDocQ.strOrdDocID = tblOrderDocQDT.strOrdDocID WHERE tblOrderDocQ.bitCleared = 0 AND "
@@ -406,8 +411,18 @@ Public Class frmRptOpenQUSet
                         cmdFilterCS.Parameters.AddWithValue("@SQstrSalesName" & lviItem.Index, lviItem.Text)
                     Next
                     strSearch = Mid(strSearch, 1, Len(strSearch) - 4)
-                    strSearch &= ") ORDER BY strCustDesc"
+                    strSearch &= ")"
                 End If
+
+                If mSystemVariables.MainForm.blnBPToolsMode = False Then
+                    strSearch &= " AND strCustCategory IN " &
+                            "(SELECT tblCustomerCat.strCustCategory " &
+                            "FROM tblCustomerCat LEFT JOIN tblCustomerCatSec ON tblCustomerCat.strCustCategory = tblCustomerCatSec.strCustCategory " &
+                            "WHERE ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) = 0 OR " &
+                            "(ISNULL((SELECT COUNT(tblCustomerCatSec.strCustCategory) FROM tblCustomerCatSec WHERE tblCustomerCatSec.strCustCategory = tblCustomerCat.strCustCategory), 0) > 0 AND tblCustomerCatSec.strUserName = @SQUserName))"
+                    cmdFilterCS.Parameters.AddWithValue("@SQUserName", mSystemVariables.PL_oCurrentUser.UserName)
+                End If
+                strSearch &= " ORDER BY strCustDesc"
 
                 cmdFilterCS.CommandText = strSearch
 
@@ -421,6 +436,7 @@ Public Class frmRptOpenQUSet
                 End Using
             End If
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
             lvwNames.EndUpdate()
             Try
