@@ -250,12 +250,12 @@ Public Class frmRptOrigInv
                 Dim newline As System.Data.DataTable = (From s As dsOrigInv.tblInvDocDTRow In ds1.tblInvDocDT
                                       Where s.uidTransactionFieldID = summaryline(count) And s.RevisionNumber = intnumber(count) Select s).CopyToDataTable
                 Dim linemax As Integer = (From s As dsOrigInv.tblInvDocDTRow In ds1.tblInvDocDT
-                                          Where s.Invoice = newline.Rows(0)("Invoice") And s.RevisionNumber = intnumber(count) + 1).Max(Function(s) s.LineNo)
+                                          Where s.Invoice = newline.Rows(0)("Invoice") And s.RevisionNumber = intnumber(count) + 1 Select s.LineNo).DefaultIfEmpty(0).Max()
                 Dim newindex As Integer = CInt(linemax.ToString) + 1
-                ' The copy takes the entry id of the target revision's rows so it groups with that
-                ' revision and not with its source.
-                intentid = (From s As dsOrigInv.tblInvDocDTRow In ds1.tblInvDocDT
-                                          Where s.Invoice = newline.Rows(0).Item("Invoice") And s.RevisionNumber = intnumber(count) + 1 Select s.lngEntID).FirstOrDefault
+                ' The copy takes the entry id of the target revision's header so it groups with that
+                ' revision and not with its source, also when that revision has no lines.
+                intentid = (From s As dsOrigInv.tblInvDocRow In ds1.tblInvDoc
+                                          Where s("Invoice") = newline.Rows(0).Item("Invoice") And s("RevisionNumber") = intnumber(count) + 1 Select CLng(s("lngEntID"))).FirstOrDefault
                 Dim ent As Integer = CInt(intentid.ToString)
                 Dim dr As DataRow = ds1.tblInvDocDT.Rows.Add
                 dr(0) = ent
