@@ -118,7 +118,7 @@ Public Class frmRptPersonsMiss
                         dsRow(2) = CDate(dr(2))
                         dsRow(3) = CStr(dr(3))
                         dsRow(4) = CLng(dr(4))
-                        dsRow(5) = CStr(dr(5)) & " " & CStr(dr(7))
+                        dsRow(5) = CStr(dr(5)) & " " & If(dr.IsDBNull(7), "", CStr(dr(7)))
                         dsRow(6) = CDec(dr(6))
                     Loop
                     dr.Close()
