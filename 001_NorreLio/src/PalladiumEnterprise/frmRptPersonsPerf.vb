@@ -100,9 +100,10 @@ Public Class frmRptPersonsPerf
         End If
 
         If FRMDebtReport.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
-            ' When the dialog is cancelled before any report has been accepted, or the viewer
-            ' holds no pages, the window closes instead of staying empty.
-            If OptionsForm Is Nothing Or Viewer1.Document.Pages.Count = 0 Then Me.Close()
+            ' When the dialog is cancelled before any report has been accepted, when the viewer
+            ' holds no pages, or when the last run failed and left no report behind the pages,
+            ' the window closes instead of staying open.
+            If OptionsForm Is Nothing Or Viewer1.Document.Pages.Count = 0 Or (aReport Is Nothing And aReportDT Is Nothing And aReportDTA Is Nothing And aReportG Is Nothing And aReportDTG Is Nothing) Then Me.Close()
         Else
 
             Try
@@ -120,6 +121,7 @@ Public Class frmRptPersonsPerf
             ' OptionsForm is only set after OK. Until then, RefreshForm keeps reopening the dialog
             ' instead of reading unset options.
             OptionsForm = FRMDebtReport
+            blnDrillDown = False
             RefreshForm()
         End If
     End Sub
@@ -520,18 +522,17 @@ Public Class frmRptPersonsPerf
                         strSQL &= " ORDER BY Z.strSalesName, Z.strCategory, Z.strCustName, Z.strInvDocID"
 
                     Else
-                        ' Header revenue is repeated on every detail line of the invoice, while
-                        ' COGS is per line. Per-row GP here mixes an invoice-level amount with a
-                        ' line-level cost.
+                        ' Revenue and COGS both come from the detail line, so each row carries
+                        ' only its own line's amounts.
                         strSQL = "SELECT ISNULL(tblInvoiceDoc.strSalesName,'<< No Sales Person >>') AS strSalesName, " & _
                                 "ISNULL(tblInv.strCategory,'') AS strCategory, " & _
                                 "(SELECT strCustDesc FROM tblCustomers WHERE strCustName = tblInvoiceDoc.strCustName), " & _
                                 "tblInvoiceDoc.dteJournalDate, " & _
                                 "tblInvoiceDoc.strInvDocID, " & _
                                 "tblInvoiceDoc.strCustName, " & _
-                                "(tblInvoiceDoc.decSubTotal + tblInvoiceDoc.decDiscAmt), " & _
+                                "DTL.decLineTotExc, " & _
                                 "DTL.decCOGS, " & _
-                                "(tblInvoiceDoc.decSubTotal + tblInvoiceDoc.decDiscAmt) - DTL.decCOGS AS GP " & _
+                                "DTL.decLineTotExc - DTL.decCOGS AS GP " & _
                                 "FROM tblInvoiceDoc " & _
                                 "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
                                 "INNER JOIN tblInv ON DTL.strPartNumber = tblInv.strPartNumber " & _
@@ -838,8 +839,13 @@ Public Class frmRptPersonsPerf
 
         Catch ex As Exception
             ' After any failure, including an empty result, the error is shown and the options
-            ' dialog reopens. If the user cancels there, the empty window closes.
+            ' dialog reopens. If the user cancels there, the window closes.
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
+            aReport = Nothing
+            aReportDT = Nothing
+            aReportDTA = Nothing
+            aReportG = Nothing
+            aReportDTG = Nothing
             btnRedo.PerformClick()
         Finally
             Try
@@ -866,21 +872,45 @@ Public Class frmRptPersonsPerf
                 cmdPerf.CommandTimeout = PL_ReportTimeout
                 cmdPerf.Connection = cn
 
-                ' The drill-down always filters on the invoice header salesperson, and it
-                ' inner-joins tblCustomers. Revenue here is decSubTotal without decDiscAmt.
-                strSQL = "SELECT ISNULL(tblInvoiceDoc.strSalesName,'<< No Sales Person >>') AS strSalesName, tblCustomers.strCustDesc, tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strInvDocID, tblInvoiceDoc.strCustName, tblInvoiceDoc.decTotal AS TotalSales, tblInvoiceDoc.decSubTotal AS Revenue, SUM(DTL.decCOGS) AS COGS, tblInvoiceDoc.decSubTotal - SUM(DTL.decCOGS) AS GP " & _
-                        "FROM tblInvoiceDoc " & _
-                        "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
-                        "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
-                        "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
+                If blnSPLineLevel = True Then
+                    ' In line-level mode the drill-down filters on the per-line salesperson, as
+                    ' the line-level detailed report does.
+                    strSQL = "SELECT Z.strSalesName, Z.strCustDesc, Z.dteJournalDate, Z.strInvDocID, Z.strCustName, " & _
+                            "SUM(Z.TotalSales) AS TotalSales, SUM(Z.Revenue) AS Revenue, SUM(Z.COGS) AS COGS, SUM(Z.Revenue - Z.COGS) AS GP " & _
+                            "FROM (SELECT ISNULL(DTL.strSalesName,'<< No Sales Person >>') AS strSalesName, tblCustomers.strCustDesc, " & _
+                            "tblInvoiceDoc.dteJournalDate, " & _
+                            "tblInvoiceDoc.strInvDocID, " & _
+                            "tblInvoiceDoc.strCustName, " & _
+                            "DTL.decLineTotExc + DTL.decLineTaxAmt AS TotalSales, " & _
+                            "CASE WHEN DTL.bitDiscountTax = 0 THEN DTL.decLineTotExc ELSE 0 END AS Revenue, " & _
+                            "ISNULL(tblInvTrackingDT.decCOGS, DTL.decCOGS) AS COGS " & _
+                            "FROM tblInvoiceDoc " & _
+                            "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
+                            "LEFT JOIN tblInvTracking ON tblInvTracking.lngInvTrackID = tblInvoiceDoc.lngInvTrackID AND tblInvTracking.intModule = 2 " & _
+                            "LEFT JOIN tblInvTrackingDT ON tblInvTracking.lngInvTrackID = tblInvTrackingDT.lngInvTrackID AND tblInvTrackingDT.intLineNo = DTL.intLineNo " & _
+                            "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
+                            "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd)) Z "
 
-                ' The single clicked name is passed as a parameter. It must match the '<< No Sales
-                ' Person >>' text for unassigned invoices to be found.
-                strSQL &= " AND (ISNULL(tblInvoiceDoc.strSalesName, '<< No Sales Person >>') = @SQRef)"
-                cmdPerf.Parameters.AddWithValue("@SQRef", strSalesName)
-                strSQL &= " GROUP BY tblInvoiceDoc.strSalesName, tblCustomers.strCustDesc, tblInvoiceDoc.strInvDocID, " & _
-                                "tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strCustName, tblInvoiceDoc.decTotal, tblInvoiceDoc.decSubTotal " & _
-                            "ORDER BY tblInvoiceDoc.strSalesName, tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strInvDocID"
+                    strSQL &= " WHERE (ISNULL(Z.strSalesName, '<< No Sales Person >>') = @SQRef)"
+                    cmdPerf.Parameters.AddWithValue("@SQRef", strSalesName)
+                    strSQL &= " GROUP BY Z.strSalesName, Z.strCustDesc, Z.strInvDocID, Z.dteJournalDate, Z.strCustName ORDER BY Z.strSalesName, Z.dteJournalDate, Z.strInvDocID"
+                Else
+                    ' In header mode the drill-down filters on the invoice header salesperson, and
+                    ' it inner-joins tblCustomers. Revenue here is decSubTotal without decDiscAmt.
+                    strSQL = "SELECT ISNULL(tblInvoiceDoc.strSalesName,'<< No Sales Person >>') AS strSalesName, tblCustomers.strCustDesc, tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strInvDocID, tblInvoiceDoc.strCustName, tblInvoiceDoc.decTotal AS TotalSales, tblInvoiceDoc.decSubTotal AS Revenue, SUM(DTL.decCOGS) AS COGS, tblInvoiceDoc.decSubTotal - SUM(DTL.decCOGS) AS GP " & _
+                            "FROM tblInvoiceDoc " & _
+                            "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
+                            "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
+                            "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
+
+                    ' The single clicked name is passed as a parameter. It must match the '<< No Sales
+                    ' Person >>' text for unassigned invoices to be found.
+                    strSQL &= " AND (ISNULL(tblInvoiceDoc.strSalesName, '<< No Sales Person >>') = @SQRef)"
+                    cmdPerf.Parameters.AddWithValue("@SQRef", strSalesName)
+                    strSQL &= " GROUP BY tblInvoiceDoc.strSalesName, tblCustomers.strCustDesc, tblInvoiceDoc.strInvDocID, " & _
+                                    "tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strCustName, tblInvoiceDoc.decTotal, tblInvoiceDoc.decSubTotal " & _
+                                "ORDER BY tblInvoiceDoc.strSalesName, tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strInvDocID"
+                End If
 
                 cmdPerf.CommandText = strSQL
                 cmdPerf.Parameters.AddWithValue("@SQStart", dteStart)
@@ -928,17 +958,42 @@ Public Class frmRptPersonsPerf
 
                 ' This is one row per invoice line within a category, with no GROUP BY, filtered
                 ' to the clicked salesperson.
-                strSQL = "SELECT ISNULL(tblInvoiceDoc.strSalesName,'<< No Sales Person >>') AS strSalesName, ISNULL(tblInv.strCategory,'') AS strCategory, tblCustomers.strCustDesc, tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strInvDocID, tblInvoiceDoc.strCustName, (tblInvoiceDoc.decSubTotal + tblInvoiceDoc.decDiscAmt), DTL.decCOGS, (tblInvoiceDoc.decSubTotal + tblInvoiceDoc.decDiscAmt) - DTL.decCOGS AS GP " & _
-                        "FROM tblInvoiceDoc " & _
-                        "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
-                        "INNER JOIN tblInv ON DTL.strPartNumber = tblInv.strPartNumber " & _
-                        "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
-                        "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
+                If blnSPLineLevel = True Then
+                    ' In line-level mode the drill-down filters on the per-line salesperson, as
+                    ' the line-level detailed report does.
+                    strSQL = "SELECT Z.strSalesName, Z.strCategory, Z.strCustDesc, Z.dteJournalDate, Z.strInvDocID, Z.strCustName, " & _
+                            "Z.Revenue AS Revenue, Z.COGS AS COGS, Z.Revenue - Z.COGS AS GP " & _
+                            "FROM (SELECT ISNULL(DTL.strSalesName,'<< No Sales Person >>') AS strSalesName, ISNULL(tblInv.strCategory,'') AS strCategory, tblCustomers.strCustDesc, " & _
+                            "tblInvoiceDoc.dteJournalDate, " & _
+                            "tblInvoiceDoc.strInvDocID, " & _
+                            "tblInvoiceDoc.strCustName, " & _
+                            "DTL.decLineTotExc AS Revenue, " & _
+                            "ISNULL(tblInvTrackingDT.decCOGS, DTL.decCOGS) AS COGS " & _
+                            "FROM tblInvoiceDoc " & _
+                            "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
+                            "LEFT JOIN tblInvTracking ON tblInvTracking.lngInvTrackID = tblInvoiceDoc.lngInvTrackID AND tblInvTracking.intModule = 2 " & _
+                            "LEFT JOIN tblInvTrackingDT ON tblInvTracking.lngInvTrackID = tblInvTrackingDT.lngInvTrackID AND tblInvTrackingDT.intLineNo = DTL.intLineNo " & _
+                            "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
+                            "INNER JOIN tblInv ON DTL.strPartNumber = tblInv.strPartNumber " & _
+                            "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd)) Z "
 
-                strSQL &= " AND (ISNULL(tblInvoiceDoc.strSalesName, '<< No Sales Person >>') = @SQRef)"
-                cmdPerf.Parameters.AddWithValue("@SQRef", strSalesName)
+                    strSQL &= " WHERE (ISNULL(Z.strSalesName, '<< No Sales Person >>') = @SQRef)"
+                    cmdPerf.Parameters.AddWithValue("@SQRef", strSalesName)
 
-                strSQL &= " ORDER BY tblInvoiceDoc.strSalesName, tblInv.strCategory, tblInvoiceDoc.strCustName, tblInvoiceDoc.strInvDocID"
+                    strSQL &= " ORDER BY Z.strSalesName, Z.strCategory, Z.strCustName, Z.strInvDocID"
+                Else
+                    strSQL = "SELECT ISNULL(tblInvoiceDoc.strSalesName,'<< No Sales Person >>') AS strSalesName, ISNULL(tblInv.strCategory,'') AS strCategory, tblCustomers.strCustDesc, tblInvoiceDoc.dteJournalDate, tblInvoiceDoc.strInvDocID, tblInvoiceDoc.strCustName, DTL.decLineTotExc, DTL.decCOGS, DTL.decLineTotExc - DTL.decCOGS AS GP " & _
+                            "FROM tblInvoiceDoc " & _
+                            "INNER JOIN tblInvoiceDocDT DTL ON tblInvoiceDoc.strInvDocID = DTL.strInvDocID " & _
+                            "INNER JOIN tblInv ON DTL.strPartNumber = tblInv.strPartNumber " & _
+                            "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
+                            "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd) "
+
+                    strSQL &= " AND (ISNULL(tblInvoiceDoc.strSalesName, '<< No Sales Person >>') = @SQRef)"
+                    cmdPerf.Parameters.AddWithValue("@SQRef", strSalesName)
+
+                    strSQL &= " ORDER BY tblInvoiceDoc.strSalesName, tblInv.strCategory, tblInvoiceDoc.strCustName, tblInvoiceDoc.strInvDocID"
+                End If
 
                 cmdPerf.CommandText = strSQL
                 cmdPerf.Parameters.AddWithValue("@SQStart", dteStart)
@@ -1325,10 +1380,9 @@ Public Class frmRptPersonsPerf
             strSalesName = e.HyperLink
             dteStart = ShownStart
             dteEnd = ShownFinish
-            blnSPLineLevel = OptionsForm.optSPLineLevel.Checked
 
-            ' The new form takes the period and grouping of the report on screen, so its export and
-            ' page-header logic follow blnGroupCat rather than this form's options.
+            ' The new form takes the period, grouping and salesperson level of the report on screen,
+            ' so its export and page-header logic follow blnGroupCat rather than this form's options.
             frmNewReport = New frmRptPersonsPerf(blnGroupCat, strSalesName, dteStart, dteEnd, blnSPLineLevel)
             frmNewReport.Show()
 
@@ -1354,7 +1408,6 @@ Public Class frmRptPersonsPerf
             strSalesName = e.HyperLink
             dteStart = ShownStart
             dteEnd = ShownFinish
-            blnSPLineLevel = OptionsForm.optSPLineLevel.Checked
 
             frmNewReport = New frmRptPersonsPerf(blnGroupCat, strSalesName, dteStart, dteEnd, blnSPLineLevel)
             frmNewReport.Show()
