@@ -68,7 +68,7 @@ Public Class frmRptPersonsSales
     ''' <summary>
     ''' Opens the detail report for one sales person. The first True flag, in the order AcctSets,
     ''' Assets, Item, Service, Buyout, AllItems, decides the filter. Items must not be Nothing, and
-    ''' it must hold at least one entry when any flag is True.
+    ''' it must hold at least one entry when any flag other than AllItems is True.
     ''' </summary>
     Public Sub New(ByVal AcctSets As Boolean, _
                    ByVal Assets As Boolean, _
@@ -87,7 +87,7 @@ Public Class frmRptPersonsSales
 
         CenterToScreen()
 
-        ' A drill-down form never gets an OptionsForm. This flag makes Load, the Excel export and
+        ' A drill-down form has no OptionsForm until Redo sets one. This flag makes Load, the Excel export and
         ' RemovePageHeader use the stored fields instead.
         blnDrillDown = True
 
@@ -168,6 +168,7 @@ Public Class frmRptPersonsSales
             End Try
             'setup report and then load it
             OptionsForm = reportOptions
+            blnDrillDown = False
             RefreshForm()
         End If
 
@@ -598,7 +599,7 @@ Public Class frmRptPersonsSales
                 strSQL = strSQL & ") "
             ElseIf blnAllItems = True Then
                 blnAnd = True
-                strSQL = strSQL & " ("
+                strSQL = strSQL & " (tblInvoiceDocDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE intType = 5) OR "
                 Dim i As Integer = 0
                 For Each itm In strItems
                     strSQL = strSQL & "tblInvoiceDocDT.strPartNumber = @SQPartNumber" & i & " OR "
