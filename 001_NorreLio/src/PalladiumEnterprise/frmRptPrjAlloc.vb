@@ -141,12 +141,12 @@ Public Class frmRptPrjAlloc
                 ' Cost of goods sold rows reuse the sales invoice lines. When they are included,
                 ' each allocated invoice line appears twice: once at selling price under '03' and
                 ' once at cost under '04'. The unit cost is decCOGS / decQty, for example 150 / 3
-                ' = 50. A line with a zero quantity makes SQL Server raise a divide-by-zero error
-                ' for the whole command. The requisition label also starts with '04', and sorting
+                ' = 50. A line with a zero quantity shows a unit cost of 0. The requisition label
+                ' also starts with '04', and sorting
                 ' on the full text puts 'Cost of Goods Sold' first.
                 cmd.CommandText &= " UNION ALL SELECT tblInvoiceDocDTPrj.strProjNumber,(SELECT strProjName FROM tblProjects WHERE strProjNumber = " & _
                                     "tblInvoiceDocDTPrj.strProjNumber) AS ProjName,'04 - Cost of Goods Sold' AS DOCTYPE,tblInvoiceDoc.strInvDocID,tblInvoiceDoc.dteJournalDate,0,tblInvoiceDocDT.strPartNumber," & _
-                                    "tblInvoiceDocDT.strPartDesc,tblInvoiceDocDT.decQty,tblInvoiceDocDT.decCOGS/tblInvoiceDocDT.decQty,tblInvoiceDocDT.decCOGS, tblInvoiceDocDTPrj.strStage, '--None--' AS Buyer " & _
+                                    "tblInvoiceDocDT.strPartDesc,tblInvoiceDocDT.decQty,CASE WHEN tblInvoiceDocDT.decQty = 0 THEN 0 ELSE tblInvoiceDocDT.decCOGS/tblInvoiceDocDT.decQty END,tblInvoiceDocDT.decCOGS, tblInvoiceDocDTPrj.strStage, '--None--' AS Buyer " & _
                                     "FROM tblInvoiceDoc INNER JOIN tblInvoiceDocDT ON tblInvoiceDoc.strInvDocID = tblInvoiceDocDT.strInvDocID INNER JOIN " & _
                                     "tblInvoiceDocDTPrj ON tblInvoiceDocDT.strInvDocID = tblInvoiceDocDTPrj.strInvDocID AND tblInvoiceDocDT.intLineNo = " & _
                                     "tblInvoiceDocDTPrj.intLineNo WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQFinish)"
@@ -174,8 +174,8 @@ Public Class frmRptPrjAlloc
             If Not OptionsForm.optAll.Checked Then
                 cmd.CommandText &= " AND ("
                 For Each item As ListViewItem In OptionsForm.lvwNames.SelectedItems
-                    cmd.CommandText &= "tblOrderDocPDTPrj.strProjNumber = @SQ2PrjNumber1" & item.Index & " OR "
-                    cmd.Parameters.AddWithValue("@SQ2PrjNumber1" & item.Index, item.Text)
+                    cmd.CommandText &= "tblOrderDocPDTPrj.strProjNumber = @SQ13PrjNumber" & item.Index & " OR "
+                    cmd.Parameters.AddWithValue("@SQ13PrjNumber" & item.Index, item.Text)
                 Next
                 cmd.CommandText = Mid(cmd.CommandText, 1, Len(cmd.CommandText) - 4) & ")"
             End If
@@ -716,7 +716,7 @@ Public Class frmRptPrjAlloc
                     ' Columns are copied by position, so item n of dsReport.tblProjects must match
                     ' column n of the SELECT list. Column 12, Buyer, is never read here; it is
                     ' selected only so the outer WHERE can filter on it. CStr, CDate, CBool and
-                    ' CDec throw on DBNull, so a NULL in any of columns 0 to 11 stops the whole
+                    ' CDec throw on DBNull, so a NULL in any of columns 0 to 11 other than 7 stops the whole
                     ' report and ends in the error dialog. The query can produce such a NULL in
                     ' two ways: ProjName, when a project number has no row in tblProjects, and the
                     ' workshop quantity, when DocType is neither 1 nor 2.
@@ -734,7 +734,7 @@ Public Class frmRptPrjAlloc
                         ' before they reach the report and its exports. For example, "AB", a tab,
                         ' then "C" becomes "ABC".
                         .Item(6) = System.Text.RegularExpressions.Regex.Replace(CStr(reader(6)), "[\x00-\x1F\x7F]", "")
-                        .Item(7) = System.Text.RegularExpressions.Regex.Replace(CStr(reader(7)), "[\x00-\x1F\x7F]", "")
+                        .Item(7) = System.Text.RegularExpressions.Regex.Replace(reader(7).ToString(), "[\x00-\x1F\x7F]", "")
                         .Item(8) = CDec(reader(8))
                         .Item(9) = CDec(reader(9))
                         .Item(10) = CDec(reader(10))
