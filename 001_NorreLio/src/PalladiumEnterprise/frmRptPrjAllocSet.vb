@@ -263,6 +263,7 @@ Public Class frmRptPrjAllocSet
 
                 cmd.CommandText = "SELECT DISTINCT UPPER(strStage) " & _
                         "FROM tblProjectsStages " & _
+                        "WHERE strStage IS NOT NULL " & _
                         "ORDER BY UPPER(strStage)"
 
             End If
