@@ -122,7 +122,8 @@ Public Class frmRptPrjCashFlow
             Viewer1.LoadDocument(aReport)
 
 
-        Catch
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         End Try
 
     End Sub
