@@ -294,6 +294,7 @@ Public Class frmRptPrjClaimStatements
     Public Sub ApplyOptionsToReport(ByRef aReport As arPrjClaimStatementsSummary, ByRef CustName As String, strFormPrinter As String)
         Dim aTabPage As TabPage
         Dim intFlow As Integer
+        Dim blnDelMethodDone As Boolean = False
 
         If OptionsForm.ucRptPrjClaimStatementsSetUp.optPreview.IsChecked Then
             ' The counter keeps each preview viewer's name unique across runs, because it is only
@@ -344,7 +345,7 @@ Public Class frmRptPrjClaimStatements
             Next
 
             ' With folder C:\Out, customer Cust1 and company Co1, this gives C:\Out\Cust1 Co1.pdf.
-            Dim FileName As String = strLoc & "\" & CustName & " " & clExportReports.ReplaceUnwantedCharaters(mSysVariables.PL_CurrentCompanyName) & ".pdf"
+            Dim FileName As String = strLoc & "\" & clExportReports.ReplaceUnwantedCharaters(CustName) & " " & clExportReports.ReplaceUnwantedCharaters(mSysVariables.PL_CurrentCompanyName) & ".pdf"
 
             ' The viewer shares the report's document, so running the report fills what is
             ' exported.
@@ -415,7 +416,7 @@ EmailStatementLine2:
 
             ' The company name comes first here, so Cust1 and Co1 give "...\Co1 Cust1.pdf" in the
             ' InternetCache folder. This file is the email attachment.
-            Dim FileName As String = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "\" & clExportReports.ReplaceUnwantedCharaters(mSysVariables.PL_CurrentCompanyName) & " " & CustName & ".pdf"
+            Dim FileName As String = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "\" & clExportReports.ReplaceUnwantedCharaters(mSysVariables.PL_CurrentCompanyName) & " " & clExportReports.ReplaceUnwantedCharaters(CustName) & ".pdf"
 
             aPrintViewer.Document = aReport.Document
 
@@ -429,11 +430,13 @@ EmailStatementLine2:
 EditStatementLine3:
         End If
 
-        If OptionsForm.ucRptPrjClaimStatementsSetUp.optCustDelMethod.IsChecked Then 'Send by customer delivery method
+        If OptionsForm.ucRptPrjClaimStatementsSetUp.optCustDelMethod.IsChecked And Not blnDelMethodDone Then 'Send by customer delivery method
+            blnDelMethodDone = True
             Dim cmsSelectDelMeth As New SqlCommand("SPProjClaimStatements", mSystemVariables.cn)
             cmsSelectDelMeth.CommandTimeout = mSystemVariables.PL_ReportTimeout
             cmsSelectDelMeth.CommandType = CommandType.StoredProcedure
             cmsSelectDelMeth.Parameters.AddWithValue("@Opt", 8)
+            cmsSelectDelMeth.Parameters.AddWithValue("@SQCustName", CustName)
             ' Any value other than Email, Fax or Hybrid reaches Case Else and throws.
             Dim intDelMethod As PL_DelMethod = CInt(cmsSelectDelMeth.ExecuteScalar())
             Select Case intDelMethod
