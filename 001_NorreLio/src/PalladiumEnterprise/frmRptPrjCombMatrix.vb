@@ -193,7 +193,7 @@ Public Class frmRptPrjCombMatrix
                         ' record's, compared case-insensitively. SegmentCode is declared inside
                         ' the project loop, so a part used by two projects gets one row per
                         ' project.
-                        If StrComp(SegmentCode, dr(1), vbTextCompare) <> 0 Then
+                        If rowRpt Is Nothing OrElse StrComp(SegmentCode, dr(1), vbTextCompare) <> 0 Then
                             SegmentCode = dr(1)
                             rowRpt = ds.tblMatrix.Rows.Add
                             rowRpt(0) = lviItem.Text         '1 - Project Code
