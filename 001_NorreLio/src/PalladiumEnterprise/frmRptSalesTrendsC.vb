@@ -220,6 +220,9 @@ Public Class frmRptSalesTrendsC
                     Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
                 End If
 
+                'Copy report data into export dataset
+                LoadReportToExport(myDataSetdsSalesTrendsC)
+
                 Title = ""
                 ' The filter options only pick the title. None of the queries here read them. Each
                 ' Increased or Decreased choice gives the same title as the other two choices in
@@ -736,13 +739,13 @@ Public Class frmRptSalesTrendsC
             ' all pages, so it stays hidden from then on.
             If reportPageCount > 1 Then
                 ' Remove page header on all but first page
-                TryCast(sender, arSalesTrendsCa).Sections.Item("PageHeader1").Visible = False
+                TryCast(sender, arSalesTrendsCa).Sections.Item("Section2").Visible = False
             End If
             ' Always clear out page footers
-            TryCast(sender, arSalesTrendsCa).Sections.Item("PageFooter1").Visible = False
+            TryCast(sender, arSalesTrendsCa).Sections.Item("Section5").Visible = False
             ' The ReportInfo1 control inside the header is hidden on every page, the first one
             ' included.
-            TryCast(sender, arSalesTrendsCa).Sections.Item("PageHeader1").Controls.Item("ReportInfo1").Visible = False
+            TryCast(sender, arSalesTrendsCa).Sections.Item("Section2").Controls.Item("ReportInfo1").Visible = False
         Else
             ' Any format other than C reaches this branch, and sender is taken to be an
             ' arSalesTrendsR. The graph copy never attaches this handler.
