@@ -304,6 +304,7 @@ Public Class frmRptSalesTrendsCSet
             lvwNames.Enabled = True
             cmdSelectAll.Enabled = True
         End If
+        GoodToGo()
     End Sub
 
     ''' <summary>
