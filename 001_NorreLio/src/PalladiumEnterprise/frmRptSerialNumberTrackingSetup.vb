@@ -104,6 +104,7 @@ Public Class frmRptSerialNumberTrackingSetup
             optFilterOptItem.Checked = True
 
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
             'Set to this year.
             dtpStart.MinDate = Settings.mSysVariables.dteCurrentYearBegan
             dtpStart.Value = Settings.mSysVariables.dteCurrentYearBegan
@@ -399,7 +400,7 @@ Public Class frmRptSerialNumberTrackingSetup
 
             'Add category Category filter based on user security.
             If Not mSystemVariables.MainForm.blnBPToolsMode Then
-                cmd.CommandText &= IIf(cmd.CommandText.Contains(" WHERE "), " AND", " WHERE") & _
+                strSQLSrc &= IIf(strSQLSrc.Contains(" WHERE "), " AND", " WHERE") & _
                     " strCategory IN (SELECT tblInvCat.strCategory FROM tblInvCat " & _
                     "LEFT JOIN tblInvCatSec ON tblInvCat.strCategory = tblInvCatSec.strCategory " & _
                     "WHERE ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) = 0 " & _
@@ -486,7 +487,7 @@ Public Class frmRptSerialNumberTrackingSetup
             End If
 
             'Check to see if we should filter against the items.
-            If optSelectedItems.Checked Then
+            If optSelectedItems.Checked Or optSearchItems.Checked Then
                 'Make sure that there are items selected.
                 If lvwItems.SelectedItems.Count > 0 And lvwItems.Items.Count <> lvwItems.SelectedItems.Count And Not optAllItems.Checked Then
                     'Filter item selections;
