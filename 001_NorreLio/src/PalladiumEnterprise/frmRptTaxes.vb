@@ -97,12 +97,12 @@ Public Class frmRptTaxes
                         strTemp = strTemp & lsvRow.Text & ","
                     Next
 
-                    strSQL = strSQL.TrimEnd(",")
+                    strTemp = strTemp.TrimEnd(",")
                     myCommand.Parameters.AddWithValue("@SQCriteria", strTemp)
                 End If
 
                 ' Lines with both a zero taxable amount and zero tax are left out.
-                strSQL = strSQL & " AND (tblTaxDT.decAmtSubTax != 0 OR tblTaxDT.decTaxAmt != 0 OR tblTaxDT.decTaxAmt != 0)"
+                strSQL = strSQL & " AND (tblTaxDT.decAmtSubTax != 0 OR tblTaxDT.decTaxAmt != 0 OR tblTaxDT.decTotOthTax != 0)"
                 ' Rows are added to the dataset in this order, so the report receives them already
                 ' sorted this way.
                 strSQL = strSQL & " ORDER BY tblTaxDT.strTaxName, tblTaxDT.intType, tblTaxDT.bitRefundable, tblTaxDT.intStatus, tblTax.intModule, tblTax.dteJournalDate"
@@ -356,7 +356,7 @@ Public Class frmRptTaxes
                             strTemp = strTemp & lsvRow.Text & ","
                         Next
 
-                        strSQL = strSQL.TrimEnd(",")
+                        strTemp = strTemp.TrimEnd(",")
                         myCommand.Parameters.AddWithValue("@SQCriteria", strTemp)
                     End If
                     strSQL = strSQL & "GROUP BY tblTaxDT.strTaxName, tblTaxDT.intStatus, tblTaxDT.bitRefundable, tblTaxDT.intType ORDER BY tblTaxDT.strTaxName, tblTaxDT.bitRefundable, tblTaxDT.intStatus, tblTaxDT.intType"
