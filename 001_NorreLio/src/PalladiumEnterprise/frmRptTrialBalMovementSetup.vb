@@ -124,7 +124,7 @@ Public Class frmRptTrialBalMovementSetup
             dteMaxJourDate = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearBegan
             dteMaxJourDateLY = NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded
             dteMinJourDateHist = DateAdd(DateInterval.Year, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
-            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYEnded)
+            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, NorreLio.Palladium.Common.Settings.mSysVariables.dteLYStarted)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
@@ -268,7 +268,7 @@ Public Class frmRptTrialBalMovementSetup
                     uidYearID = drHistYear(0)
                     dtpFrom.MinDate = drHistYear(1)
                     dtpFrom.MaxDate = drHistYear(2)
-                    dtpFrom.Value = drHistYear(2)
+                    dtpFrom.Value = drHistYear(1)
                     dtpTo.MinDate = drHistYear(1)
                     dtpTo.MaxDate = drHistYear(2)
                     dtpTo.Value = drHistYear(2)
