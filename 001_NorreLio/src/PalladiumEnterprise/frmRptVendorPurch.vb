@@ -166,7 +166,7 @@ Public Class frmRptVendorPurch
                 cmd &= " tblInvoiceDocPDT.strPartDesc, "
                 cmd &= "tblInvoiceDocP.strInvPDocID, "
                 cmd &= "tblInvoiceDocP.strVendInvNo, "
-                cmd &= " tblInvoiceDocP.lngJourID, "
+                cmd &= " ISNULL(tblInvoiceDocP.lngJourID,0), "
                 cmd &= "tblInvoiceDocPDT.decBuyQty, "
                 cmd &= "tblInvoiceDocPDT.strBuyUnit, "
                 cmd &= " tblInvoiceDocPDT.decStockQty, "
@@ -330,10 +330,16 @@ Public Class frmRptVendorPurch
                                 cmd = Microsoft.VisualBasic.Mid(cmd, 1, Len(cmd) - 4)
                             Else
                                 If Not .chkInactiveItems.Checked Then
-                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 1) AND (bitInactive = 0) AND tblInv.bitOtherCmp = 0)"
+                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 1) AND (bitInactive = 0) AND tblInv.bitOtherCmp = 0"
                                 Else
-                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 1) AND tblInv.bitOtherCmp = 0)"
+                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 1) AND tblInv.bitOtherCmp = 0"
                                 End If
+                                If Not mSystemVariables.MainForm.blnBPToolsMode Then
+                                    cmd &= " AND strCategory IN (SELECT tblInvCat.strCategory FROM tblInvCat LEFT JOIN tblInvCatSec " _
+                                    & "ON tblInvCat.strCategory = tblInvCatSec.strCategory WHERE ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) = 0 OR " _
+                                    & "(ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) > 0 AND tblInvCatSec.strUserName = @SQUserName))"
+                                End If
+                                cmd &= ")"
                             End If
                             cmd &= ") "
                         ElseIf .optService.Checked Then
@@ -347,10 +353,16 @@ Public Class frmRptVendorPurch
                                 cmd = Microsoft.VisualBasic.Mid(cmd, 1, Len(cmd) - 4)
                             Else
                                 If Not .chkInactiveItems.Checked Then
-                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 4) AND (bitInactive = 0) AND tblInv.bitOtherCmp = 0)"
+                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 4) AND (bitInactive = 0) AND tblInv.bitOtherCmp = 0"
                                 Else
-                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 4) AND tblInv.bitOtherCmp = 0)"
+                                    cmd &= "tblInvoiceDocPDT.strPartNumber IN (SELECT strPartNumber FROM tblInv WHERE (intType = 4) AND tblInv.bitOtherCmp = 0"
                                 End If
+                                If Not mSystemVariables.MainForm.blnBPToolsMode Then
+                                    cmd &= " AND strCategory IN (SELECT tblInvCat.strCategory FROM tblInvCat LEFT JOIN tblInvCatSec " _
+                                    & "ON tblInvCat.strCategory = tblInvCatSec.strCategory WHERE ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) = 0 OR " _
+                                    & "(ISNULL((SELECT COUNT(tblInvCatSec.strCategory) FROM tblInvCatSec WHERE tblInvCatSec.strCategory = tblInvCat.strCategory), 0) > 0 AND tblInvCatSec.strUserName = @SQUserName))"
+                                End If
+                                cmd &= ")"
                             End If
                             cmd &= ") "
                         ElseIf .optAllItems.Checked Then
