@@ -103,8 +103,8 @@ Public Class frmRptVendorPurchSetup
             cmd.Connection = mSystemVariables.cn
             If Me.optSearch.Checked = True Then
                 ' Searching needs at least 3 characters. Exiting here still runs Finally, so the
-                ' cleared list has its update ended and the connection is closed, but GoodToGo is
-                ' not re-run.
+                ' cleared list has its update ended and the connection is closed, and GoodToGo is
+                ' re-run first.
                 If Len(Me.txtSearch.Text) > 2 Then
                     If Me.chkInactive.Checked = True Then
                         cmd.CommandText = "SELECT strVendName, strVendDesc FROM tblVendors WHERE (strVendName LIKE @SQSearchBy OR" & _
@@ -118,6 +118,7 @@ Public Class frmRptVendorPurchSetup
                     ' or description. Any % or _ typed by the user also acts as a wildcard.
                     cmd.Parameters.AddWithValue("@SQSearchBy", "%" & Me.txtSearch.Text & "%")
                 Else
+                    Call GoodToGo()
                     Exit Sub
                 End If
             Else
