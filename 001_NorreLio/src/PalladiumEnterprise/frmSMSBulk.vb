@@ -187,6 +187,8 @@ Public Class frmSMSBulk
 
             Catch ex As Exception
                 MessageBox.Show("Error during import. Please check your import to make sure all blank rows have been removed, and the column you are importing contains correct cell numbers.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                frmSMSBulkExcel.Dispose()
             End Try
 
         End If
@@ -197,7 +199,7 @@ Public Class frmSMSBulk
 
         Try
 
-            Dim frmSMSBulkOutlook As New frmSMSBulkOutlook
+            Using frmSMSBulkOutlook As New frmSMSBulkOutlook
             Dim Outlk As New Microsoft.Office.Interop.Outlook.Application
             Dim Con As String = "MAPI"
             Dim Items As Microsoft.Office.Interop.Outlook.Items = Outlk.GetNamespace(Con).GetDefaultFolder(Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderContacts).Items
@@ -257,6 +259,7 @@ Public Class frmSMSBulk
             Next
 
             CalcNumberOfMessages()
+            End Using
 
         Catch ex As Exception
 
