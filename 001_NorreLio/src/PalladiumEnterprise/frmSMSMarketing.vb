@@ -332,9 +332,13 @@ Public Class frmSMSMarketing
             MessageBox.Show("Please Enter an SMS Message.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
         End If
 
-        ' Sending is blocked only by the label reading 0. The label is written solely from integer
-        ' counts here, so the conversion does not meet other text.
-        If CType(Me.lblCreditsReq.Text, Integer) = 0 Then
+        ' Sending is blocked when no row is ticked. The label still holds the fetched count until
+        ' the grid changes, so the ticked rows are counted here.
+        Dim intChecked As Integer = 0
+        For i As Integer = 1 To Me.flxCustCell.Rows.Count - 1 Step 1
+            If CType(Me.flxCustCell.Item(i, 0), Boolean) Then intChecked += 1
+        Next i
+        If intChecked = 0 Then
             MessageBox.Show("Please Find " & mSystemVariables.PL_NameCustomer & "s / Select " & mSystemVariables.PL_NameCustomer & "s to Send SMS to.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
         End If
 
@@ -461,8 +465,7 @@ Public Class frmSMSMarketing
     End Sub
 
     ''' <summary>
-    ''' Recounting on every grid change keeps the label equal to the number of ticked rows, which is
-    ''' the value btnSendNow_Click checks.
+    ''' Recounting on every grid change keeps the label equal to the number of ticked rows.
     ''' </summary>
     Private Sub flxCustCell_GridChanged(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.GridChangedEventArgs) Handles flxCustCell.GridChanged
         Dim intChecked As Integer = 0
