@@ -68,7 +68,7 @@ Public Class frmSMSMessage
     End Sub
 
     Private Sub cmdFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFind.Click
-        Dim DG As New frmSMSNumberLookup
+        Using DG As New frmSMSNumberLookup
         Dim DR As DialogResult
         DR = DG.ShowDialog()
         If DR = Windows.Forms.DialogResult.OK Then
@@ -80,11 +80,12 @@ Public Class frmSMSMessage
                 txtCellPhone.Text = ""
             End Try
         End If
+        End Using
     End Sub
     Private Sub cmdOutlook_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOutlook.Click
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim frmOut As New frmSMSOutlook
+            Using frmOut As New frmSMSOutlook
             Dim app As New Microsoft.Office.Interop.Outlook.Application
             Dim items As Outlook.Items = app.GetNamespace("MAPI").GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts).Items
             Dim c As Outlook.ContactItem = items.GetFirst
@@ -117,6 +118,7 @@ Public Class frmSMSMessage
             If Len(ContNo) > 0 Then
                 Me.txtCellPhone.Text = ContNo
             End If
+            End Using
         Catch ex As System.Exception
             MessageBox.Show("Error connecting to Outlook. You must have Outlook installed on your computer to use this function. Error: " & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
