@@ -17,7 +17,7 @@ Partial Public Class frmSales
         ' Only posted documents can be changed this way. For an unposted document the click does
         ' nothing.
         If blnPosted Then
-            Dim fChgRef As New frmDocumentRefChg
+            Using fChgRef As New frmDocumentRefChg
             fChgRef.txtReference.Text = txtReference.Text
             fChgRef.txtAddInfo.Text = txtAddInfo.Text
             fChgRef.txtVendorInv.Visible = False
@@ -285,6 +285,7 @@ TryAgain:
                     ' trn starts as Nothing so the Catch can tell whether BeginTransaction was
                     ' reached before trying to roll back.
                     Dim trn As SqlClient.SqlTransaction = Nothing
+                    Dim blnSPAllLines As Boolean = False
                     If cn.State <> ConnectionState.Open Then
                         cn.Open()
                     End If
@@ -312,9 +313,9 @@ TryAgain:
                             End If
                             If SSpers = True Then
                                 If MessageBox.Show("Apply Sales Person change to All Lines?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                                    ' This statement always targets tblInvoiceDocDT by
-                                    ' strInvDocID, whatever the transaction type.
-                                    Dim cmdSPLine As New SqlCommand("UPDATE tblInvoiceDocDT SET strSalesName = @SQstrSalesName WHERE strInvDocID = @SQDocID", cn, trn)
+                                    ' Invoices and credit notes update tblInvoiceDocDT by
+                                    ' strInvDocID. Every other type updates tblOrderDocDT by strOrdDocID.
+                                    Dim cmdSPLine As New SqlCommand(If(Me.TransactionType = SalesType.Invoice Or Me.TransactionType = SalesType.CreditNote, "UPDATE tblInvoiceDocDT SET strSalesName = @SQstrSalesName WHERE strInvDocID = @SQDocID", "UPDATE tblOrderDocDT SET strSalesName = @SQstrSalesName WHERE strOrdDocID = @SQDocID"), cn, trn)
                                     cmdSPLine.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
                                     ' When no sales person is chosen, the lines get NULL rather
                                     ' than an empty string, matching the header update.
@@ -324,19 +325,7 @@ TryAgain:
                                         cmdSPLine.Parameters.AddWithValue("@SQstrSalesName", fChgRef.cboSalesPerson.Text)
                                     End If
                                     cmdSPLine.ExecuteNonQuery()
-
-                                    Dim nRow As Integer
-                                    ' Row 0 is the grid header, so lines start at 1. Rows whose
-                                    ' column 1 is empty are skipped. Columns 52 and 63 are tied to
-                                    ' the grid layout and must move with it.
-                                    For nRow = 1 To flxSales.Rows.Count - 1
-                                        If flxSales(nRow, 1) IsNot Nothing Then
-                                            If CStr(flxSales(nRow, 1)).Length > 0 Then
-                                                flxSales(nRow, 52) = fChgRef.cboSalesPerson.SelectedItem
-                                                flxSales(nRow, 63) = fChgRef.cboSalesPerson.SelectedItem
-                                            End If
-                                        End If
-                                    Next
+                                    blnSPAllLines = True
                                 End If
                             End If
                         End If
@@ -487,6 +476,21 @@ TryAgain:
                     chkBookmark.Checked = fChgRef.chkBookmark.Checked
                     chkPODRequired.Checked = fChgRef.chkPODRequired.Checked
 
+                    If blnSPAllLines Then
+                        Dim nRow As Integer
+                        ' Row 0 is the grid header, so lines start at 1. Rows whose
+                        ' column 1 is empty are skipped. Columns 52 and 63 are tied to
+                        ' the grid layout and must move with it.
+                        For nRow = 1 To flxSales.Rows.Count - 1
+                            If flxSales(nRow, 1) IsNot Nothing Then
+                                If CStr(flxSales(nRow, 1)).Length > 0 Then
+                                    flxSales(nRow, 52) = fChgRef.cboSalesPerson.SelectedItem
+                                    flxSales(nRow, 63) = fChgRef.cboSalesPerson.SelectedItem
+                                End If
+                            End If
+                        Next
+                    End If
+
                     ' The index is looked up again in this form's own list, because the two lists
                     ' are filled separately and positions may differ.
                     If fChgRef.cboSalesPerson.SelectedIndex < 0 Then
@@ -566,6 +570,7 @@ TryAgain:
                 End Try
 
             End If
+            End Using
         End If
     End Sub
 
