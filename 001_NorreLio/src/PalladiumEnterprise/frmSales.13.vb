@@ -13,8 +13,9 @@ Partial Public Class frmSales
     ''' credit request move to that credit note, and the form then reopens as the credit note.
     ''' </summary>
     Private Sub btnApplyToCreditNote_Click(sender As Object, e As EventArgs) Handles btnApplyToCreditNote.Click
+        Dim CNTran As SqlClient.SqlTransaction = Nothing
         Try
-            Dim PickCreditNote As New frmSalesDocPicker(frmSalesDocPicker.TypeToFind.ApplyToCreditNote, dtePickerStartDate, dtePickerEndDate, False, False, False, "", False, "")
+            Using PickCreditNote As New frmSalesDocPicker(frmSalesDocPicker.TypeToFind.ApplyToCreditNote, dtePickerStartDate, dtePickerEndDate, False, False, False, "", False, "")
 
             PickCreditNote.txtCustName.Text = txtCustNumber.Text
 
@@ -193,6 +194,8 @@ Partial Public Class frmSales
                                 ' credit note. The loop below rewrites those rows and Update saves
                                 ' them.
                                 SSQLCNustTransDT.Parameters.AddWithValue("@SQlngCustTrID", CRCustTrID)
+                                CNTran = cn.BeginTransaction()
+                                SSQLCNustTransDT.Transaction = CNTran
 
                                 Using dtCustTrans As New DataTable
                                     Using CNdaCustTransDT As New SqlClient.SqlDataAdapter(SSQLCNustTransDT)
@@ -262,10 +265,11 @@ Partial Public Class frmSales
                                         Dim cmdCustTrans_Builder As New SqlClient.SqlCommandBuilder(CNdaCustTransDT)
 
                                         CNdaCustTransDT.UpdateCommand = cmdCustTrans_Builder.GetUpdateCommand
+                                        CNdaCustTransDT.UpdateCommand.Transaction = CNTran
 
                                         ' Update writes these rows back before the user is asked
-                                        ' to confirm below. Answering No after this point leaves
-                                        ' them saved.
+                                        ' to confirm below. Answering No after this point rolls
+                                        ' them back.
                                         CNdaCustTransDT.Update(dtCustTrans)
                                     End Using
                                 End Using
@@ -283,7 +287,7 @@ Partial Public Class frmSales
                                         ' number.
                                         Dim AssignCRtoCN As New SqlClient.SqlCommand _
                                               ("UPDATE tblInvoiceDoc SET strOrdDocID = @SQstrCRDocID, strReference = CASE WHEN LEN(ISNULL(strReference,'')) = 0 THEN CASE WHEN LEN(@SQstrCRReference) > 0 THEN @SQstrCRReference ELSE @SQstrCRDocID END ELSE strReference END, bitFromSO = 1 " & _
-                                               "WHERE strInvDocID = @SQstrCNDocID", cn)
+                                               "WHERE strInvDocID = @SQstrCNDocID", cn, CNTran)
 
                                         AssignCRtoCN.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                         AssignCRtoCN.Parameters.AddWithValue("@SQstrCRReference", txtReference.Text)
@@ -295,7 +299,7 @@ Partial Public Class frmSales
                                         ' set to the credit note number only when empty.
                                         Dim UpdateCR As New SqlClient.SqlCommand _
                                                 ("UPDATE tblOrderDoc SET strReference = CASE WHEN LEN(ISNULL(strReference,'')) = 0 THEN @SQstrCNDocID ELSE strReference END, bitCleared = 1 " & _
-                                                 "WHERE strOrdDocID = @SQstrCRDocID", cn)
+                                                 "WHERE strOrdDocID = @SQstrCRDocID", cn, CNTran)
 
                                         UpdateCR.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                         UpdateCR.Parameters.AddWithValue("@SQstrCNDocID", PickCreditNote.strPickedDocNumber)
@@ -308,7 +312,7 @@ Partial Public Class frmSales
                                         ' header.
                                         Dim UpdateCustTransCRID As New SqlClient.SqlCommand( _
                                         "UPDATE tblCustTransDT SET lngCustTrID = @SQlngCustTrIDCN " & _
-                                        "WHERE lngCustTrID = @SQlngCustTrID AND lngCustPayID IS NOT NULL", cn)
+                                        "WHERE lngCustTrID = @SQlngCustTrID AND lngCustPayID IS NOT NULL", cn, CNTran)
 
                                         UpdateCustTransCRID.Parameters.AddWithValue("@SQlngCustTrID", CRCustTrID)
                                         UpdateCustTransCRID.Parameters.AddWithValue("@SQlngCustTrIDCN", CNCustTrID)
@@ -321,8 +325,11 @@ Partial Public Class frmSales
 
                                         DeleteCustTrans.Parameters.AddWithValue("@SQlngCustTrID", CRCustTrID)
 
+                                        DeleteCustTrans.Transaction = CNTran
                                         DeleteCustTrans.ExecuteNonQuery()
+                                        CNTran.Commit()
                                     Else
+                                        CNTran.Rollback()
                                         Exit Sub
                                     End If
                                 End If
@@ -334,10 +341,10 @@ Partial Public Class frmSales
                                     Throw New Palladium.Common.Settings.InvalidUserOperationException("Credit Note amount cannot be less than the converted Credit Request's Receipt's amount.")
                                 ElseIf NextAmount <= -CRAmount Then
                                     If MessageBox.Show("Assigning the Credit Request to a Credit Note will Cancel the Credit Request and Reapply any Applied Credit Request Receipts to the Credit Note. Do you wish to Continue?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-
+                                        CNTran = cn.BeginTransaction()
                                         Dim AssignCRtoCN_1 As New SqlClient.SqlCommand _
                                             ("UPDATE tblInvoiceDoc SET strOrdDocID = @SQstrCRDocID, strReference = CASE WHEN LEN(ISNULL(strReference,'')) = 0 THEN CASE WHEN LEN(@SQstrCRReference) > 0 THEN @SQstrCRReference ELSE @SQstrCRDocID END ELSE strReference END, bitFromSO = 1 " & _
-                                             "WHERE strInvDocID = @SQstrCNDocID", cn)
+                                             "WHERE strInvDocID = @SQstrCNDocID", cn, CNTran)
 
                                         AssignCRtoCN_1.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                         AssignCRtoCN_1.Parameters.AddWithValue("@SQstrCRReference", txtReference.Text)
@@ -347,7 +354,7 @@ Partial Public Class frmSales
 
                                         Dim UpdateCR As New SqlClient.SqlCommand _
                                                 ("UPDATE tblOrderDoc SET strReference = CASE WHEN LEN(ISNULL(strReference,'')) = 0 THEN @SQstrCNDocID ELSE strReference END, bitCleared = 1 " & _
-                                                 "WHERE strOrdDocID = @SQstrCRDocID", cn)
+                                                 "WHERE strOrdDocID = @SQstrCRDocID", cn, CNTran)
 
                                         UpdateCR.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                         UpdateCR.Parameters.AddWithValue("@SQstrCNDocID", PickCreditNote.strPickedDocNumber)
@@ -356,7 +363,7 @@ Partial Public Class frmSales
 
                                         Dim UpdateCustTransCRID As New SqlClient.SqlCommand( _
                                         "UPDATE tblCustTransDT SET lngCustTrID = @SQlngCustTrIDCN " & _
-                                        "WHERE lngCustTrID = @SQlngCustTrID AND lngCustPayID IS NOT NULL", cn)
+                                        "WHERE lngCustTrID = @SQlngCustTrID AND lngCustPayID IS NOT NULL", cn, CNTran)
 
                                         UpdateCustTransCRID.Parameters.AddWithValue("@SQlngCustTrID", CRCustTrID)
                                         UpdateCustTransCRID.Parameters.AddWithValue("@SQlngCustTrIDCN", CNCustTrID)
@@ -365,11 +372,12 @@ Partial Public Class frmSales
 
                                         Dim DeleteCustTrans As New SqlClient.SqlCommand _
                                                 ("DELETE tblCustTrans " & _
-                                                 "WHERE lngCustTrID = @SQlngCustTrID", cn)
+                                                 "WHERE lngCustTrID = @SQlngCustTrID", cn, CNTran)
 
                                         DeleteCustTrans.Parameters.AddWithValue("@SQlngCustTrID", CRCustTrID)
 
                                         DeleteCustTrans.ExecuteNonQuery()
+                                        CNTran.Commit()
                                     Else
                                         Exit Sub
                                     End If
@@ -380,10 +388,10 @@ Partial Public Class frmSales
                             ' detail lines move; the credit note's transaction only gets
                             ' strSoNumber set to the credit request number.
                             If MessageBox.Show("Assigning the Credit Request to a Credit Note will Cancel the Credit Request and Reapply any Applied Credit Request Receipts to the Credit Note. Do you wish to Continue?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-
+                                CNTran = cn.BeginTransaction()
                                 Dim AssignCRtoCN_2 As New SqlClient.SqlCommand _
                                     ("UPDATE tblInvoiceDoc SET strOrdDocID = @SQstrCRDocID, strReference = CASE WHEN LEN(ISNULL(strReference,'')) = 0 THEN CASE WHEN LEN(@SQstrCRReference) > 0 THEN @SQstrCRReference ELSE @SQstrCRDocID END ELSE strReference END, bitFromSO = 1 " & _
-                                     "WHERE strInvDocID = @SQstrCNDocID", cn)
+                                     "WHERE strInvDocID = @SQstrCNDocID", cn, CNTran)
 
                                 AssignCRtoCN_2.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                 AssignCRtoCN_2.Parameters.AddWithValue("@SQstrCRReference", txtReference.Text)
@@ -393,7 +401,7 @@ Partial Public Class frmSales
 
                                 Dim UpdateCR As New SqlClient.SqlCommand _
                                         ("UPDATE tblOrderDoc SET strReference = CASE WHEN LEN(ISNULL(strReference,'')) = 0 THEN @SQstrCNDocID ELSE strReference END, bitCleared = 1 " & _
-                                         "WHERE strOrdDocID = @SQstrCRDocID", cn)
+                                         "WHERE strOrdDocID = @SQstrCRDocID", cn, CNTran)
 
                                 UpdateCR.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                 UpdateCR.Parameters.AddWithValue("@SQstrCNDocID", PickCreditNote.strPickedDocNumber)
@@ -402,18 +410,19 @@ Partial Public Class frmSales
 
                                 Dim UpdateCustTransCRID As New SqlClient.SqlCommand _
                                         ("UPDATE tblCustTrans SET strSoNumber = @SQstrCRDocID " & _
-                                         "WHERE strInvDocID = @SQstrInvDocID", cn)
+                                         "WHERE strInvDocID = @SQstrInvDocID", cn, CNTran)
 
                                 UpdateCustTransCRID.Parameters.AddWithValue("@SQstrCRDocID", txtDocNumber.Text)
                                 UpdateCustTransCRID.Parameters.AddWithValue("@SQstrInvDocID", PickCreditNote.strPickedDocNumber)
 
                                 UpdateCustTransCRID.ExecuteNonQuery()
 
-                                Dim DeleteCustTrans As New SqlClient.SqlCommand("DELETE tblCustTrans WHERE lngCustTrID = @SQlngCustTrID", cn)
+                                Dim DeleteCustTrans As New SqlClient.SqlCommand("DELETE tblCustTrans WHERE lngCustTrID = @SQlngCustTrID", cn, CNTran)
 
                                 DeleteCustTrans.Parameters.AddWithValue("@SQlngCustTrID", CRCustTrID)
 
                                 DeleteCustTrans.ExecuteNonQuery()
+                                CNTran.Commit()
                             Else
                                 Exit Sub
                             End If
@@ -432,11 +441,12 @@ Partial Public Class frmSales
                     MessageBox.Show("Please select Credit Note.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
+            End Using
         Catch ex As Exception
-            ' The commands above are given no transaction. Statements that already ran stay in the
-            ' database when a later one fails. A failure while closing is swallowed so the
-            ' original exception is still shown.
+            ' The writes run in a transaction, which is rolled back here if it was not committed.
+            ' A failure while closing is swallowed so the original exception is still shown.
             Try
+                If CNTran IsNot Nothing AndAlso CNTran.Connection IsNot Nothing Then CNTran.Rollback()
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
             End Try
