@@ -121,9 +121,12 @@ Partial Public Class frmSales
                     tran = cn.BeginTransaction
 
                     'Delete and existing re-pos with this name
+                    Dim cmdDelLines As New SqlClient.SqlCommand("DELETE FROM tblSalesREDT WHERE strREName = @SQstrREName", cn, tran)
+                    cmdDelLines.Parameters.AddWithValue("@SQstrREName", frm.txtName.Text)
+                    cmdDelLines.ExecuteNonQuery()
                     Dim cmdDel As New SqlClient.SqlCommand("DELETE FROM tblSalesRE WHERE strREName = @SQstrREName", cn, tran)
                     ' Deleting before inserting makes saving under an existing name replace that
-                    ' entry's header row.
+                    ' entry's header and line rows.
                     cmdDel.Parameters.AddWithValue("@SQstrREName", frm.txtName.Text)
                     cmdDel.ExecuteNonQuery()
 
