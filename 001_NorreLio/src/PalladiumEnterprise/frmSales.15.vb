@@ -25,10 +25,10 @@ Partial Public Class frmSales
     Private Sub btnExcelOrderImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExcelOrderImport.Click, mnuExcelOrderImport.Click
 
         Dim frmProgress As New frmProgressDialog
+        Dim frmImports As New frmSalesItemImport
 
         Try
 
-            Dim frmImports As New frmSalesItemImport
             'CP-2352- Order Import from Excel 
             frmImports.IsExcelOrderImport = True
             frmImports.CustomerAccountNumber = txtCustNumber.Text
@@ -110,6 +110,7 @@ Partial Public Class frmSales
             ' False for the cancel flag.
             blnSNLotCancelled = False 'CP-621 Ensure tracking is cancel case is set off
             frmProgress.Close()
+            frmImports.Dispose()
             'Session variables update for Exceptions
             MenuStrip1.Enabled = True
             ToolStrip1.Enabled = True
@@ -164,7 +165,7 @@ Partial Public Class frmSales
             End If
 
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, Me, False)
         Finally
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             frmBuyoutCost.Dispose()
