@@ -217,6 +217,8 @@ Partial Public Class frmSales
                                 End Select
                             Catch : End Try
                         Next
+                    Else
+                        dr2.Close()
                     End If
                     ' The last group never sees a change of key inside the loop, so it is written
                     ' here.
