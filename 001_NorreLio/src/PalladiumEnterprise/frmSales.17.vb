@@ -73,15 +73,19 @@ Partial Public Class frmSales
 
                     If Len(flxSales(flxSales.Selection.r1, 1)) > 0 Then
                         cmdInv.Parameters.AddWithValue("@SQstrPartNumber", CStr(flxSales(flxSales.Selection.r1, 1)))
+                    Else
+                        cmdInv.Parameters.AddWithValue("@SQstrPartNumber", DBNull.Value)
                     End If
                     cmdInv.CommandText = sqlInv
-                    ' COUNT returns one value, so any upsell row for the part number counts as an
-                    ' upsell item.
-                    If CInt(cmdInv.ExecuteScalar()) > 0 Then blnConsumableInv = True
-
-
-                    ' The connection is closed after the lookup even if it was open on entry.
-                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                    Try
+                        ' COUNT returns one value, so any upsell row for the part number counts as an
+                        ' upsell item.
+                        If CInt(cmdInv.ExecuteScalar()) > 0 Then blnConsumableInv = True
+                    Finally
+                        ' The connection is closed after the lookup even if it was open on entry.
+                        If cn.State <> ConnectionState.Closed Then cn.Close()
+                        cmdInv.Dispose()
+                    End Try
 
                     If blnConsumableInv = True And flxSales(flxSales.Selection.r1, 75) <> True Then
                         If flxSales.ColSel = 4 Then
