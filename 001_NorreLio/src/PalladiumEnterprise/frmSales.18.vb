@@ -53,6 +53,7 @@ Partial Public Class frmSales
                     strAutoSearch = ""
                     frmNew.ShowList = True
                     If frmNew.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
+                        frmNew.Dispose()
                         flxSales.Focus()
                         ' Selecting column 3 and then column 1 of the last row leaves the cursor
                         ' in the item column of the last row.
@@ -73,12 +74,13 @@ Partial Public Class frmSales
                     If Len(flxSales(e.Row, 1)) = 0 Then Exit Sub
                     If AllowSerialLotRowChange(e.Row) = False Then Exit Sub
                     Dim frmLocation As New frmInvLocationPicker(flxSales(e.Row, 1), True, flxSales(e.Row, 15), False)
-                    If frmLocation.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+                    If frmLocation.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then frmLocation.Dispose() : Exit Sub
 
                     ' This relies on an OK result meaning one item is selected. With none
-                    ' selected, the indexer throws and the Catch clears the row.
+                    ' selected, the indexer throws and the Catch reports the error.
                     flxSales(e.Row, 3) = frmLocation.lvwInventory.SelectedItems(0).Text
                     strDefaultInvLocation = frmLocation.lvwInventory.SelectedItems(0).Text
+                    frmLocation.Dispose()
                     GetWarehouseDetails(e.Row)
                     FetchLocationChange(e.Row)
 
@@ -138,10 +140,9 @@ Partial Public Class frmSales
                                         SerialDetails.Item(i1 - 1).OldLastStatus = Nothing
                                         SerialDetails.Item(i1 - 1).OldSerialLotType = Nothing
                                         SerialDetails.Item(i1 - 1).OldLineNumber = Nothing
-                                        ' OldQuantity was just reset to 1, so TotalQty counts the
-                                        ' entries rather than summing their old quantities. Three
-                                        ' serials on the line set the quantity to 3.
-                                        TotalQty = TotalQty + SerialDetails.Item(i1 - 1).OldQuantity
+                                        ' Quantity now holds the restored value, so TotalQty sums
+                                        ' the restored quantities of all entries.
+                                        TotalQty = TotalQty + SerialDetails.Item(i1 - 1).Quantity
                                     Next
                                     'Set the quantity back to the total serialed
                                     If Not TotalQty = CDec(flxSales(e.Row, 4)) Then
@@ -406,9 +407,9 @@ Partial Public Class frmSales
 
                 End If
 
-            Catch ex As Exception : flxSales.Rows(e.Row).Clear(ClearFlags.Content)
-                ' Any exception thrown by the buttons above is caught here. It clears the whole
-                ' row's content, then returns focus to the row's item column.
+            Catch ex As Exception : ErrorDialog.Show(ex, CType(Me, System.Windows.Forms.Form), False)
+                ' Any exception thrown by the buttons above is caught here. It is reported,
+                ' then focus returns to the row's item column.
                 flxSales.Select(e.Row, 1, True)
             Finally
                 ' This runs after every button, including the Exit Sub paths inside the Try,
