@@ -871,6 +871,7 @@ Partial Public Class frmSales
                                 blnUpsellItemLoad = False
                                 If cn.State <> ConnectionState.Open Then cn.Open()
                                 FetchUpsellItems(CStr(flxSales.Item(Row, 1)), False, Row)
+                                If cn.State <> ConnectionState.Closed Then cn.Close()
                             Case mEnums.PL_Processing.Enter
                                 If Len(CStr(flxSales.Item(Row, COL_PARTNO))) > 0 Then
                                     flxSales.Select(flxSales.Row, COL_QTY, True)
@@ -2292,6 +2293,7 @@ Partial Public Class frmSales
                             End If
                         Next
 
+                        strUsername = ""
                         Do
 650:
                             If objAuth.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
