@@ -163,8 +163,8 @@ Partial Public Class frmSales
                     strCustCurrencyCode = CStr(drCustSettings(2))
                 End If
 
-                ' If multicurrency is on and the customer uses the home currency, neither branch
-                ' runs, so the exchange controls keep their current visibility.
+                ' If multicurrency is on and the customer uses the home currency, the exchange
+                ' controls are hidden and the total label is reset as ClearForm leaves it.
                 If StrComp(strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode, CompareMethod.Text) <> 0 And mSystemVariables.PL_MulticurrencyEnabled = True Then
                     lblExchange.Visible = True
                     If LoadCombosButDontSet = False Then lblExchange.Enabled = True
@@ -174,10 +174,11 @@ Partial Public Class frmSales
                     If LoadCombosButDontSet = False Then cmdExchange.Enabled = True
 
                     lblTotalAmt.Text = "Total (" & strCustCurrencyCode & "):"
-                ElseIf mSystemVariables.PL_MulticurrencyEnabled = False Then
+                Else
                     lblExchange.Visible = False
                     nudExchange.Visible = False
                     cmdExchange.Visible = False
+                    lblTotalAmt.Text = "Total:"
                 End If
 
                 ' Only columns 1, 9, 17, 20, 21 and 24 are tested for NULL. A NULL in any other
