@@ -388,13 +388,18 @@ Partial Public Class frmSales
                     End While
                     dtrLocations.Close()
                 End Using
-                ' Bound only after every row is read, so a failed query leaves the list empty
-                ' rather than partly filled.
+                ' Bound only after every row is read, so a failed query leaves only the default
+                ' row rather than a partly filled list.
                 cboDelLocations.DataSource = dtbAddresses
 
             Catch ex As Exception
+                ErrorDialog.Show(ex, Me, False)
                 Try
                     cboDelLocations.Items.Clear()
+                    While dtbAddresses.Rows.Count > 1
+                        dtbAddresses.Rows.RemoveAt(1)
+                    End While
+                    cboDelLocations.DataSource = dtbAddresses
                 Catch
                 End Try
             Finally
@@ -534,7 +539,8 @@ Partial Public Class frmSales
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         End Try
     End Sub
 
