@@ -363,7 +363,7 @@ Partial Public Class frmSales
                     ' Both limits are exclusive, so a total exactly equal to a group's
                     ' docLimitIncFrom or docLimitIncTo matches no group with that limit. The
                     ' absolute total is used, so credits fall into the same bands as sales.
-                    Dim dtApprovers As DataTable = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom < " & ValueTotal & "	and  docLimitIncTo > " & ValueTotal & " and intApproverType = " & EnumPQApprovalType.SalesOrder)
+                    Dim dtApprovers As DataTable = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom < " & ValueTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "	and  docLimitIncTo > " & ValueTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & " and intApproverType = " & EnumPQApprovalType.SalesOrder)
 
                     cboApprovers.DataSource = dtApprovers
                     cboApprovers.DisplayMember = "strGroupName"
@@ -388,7 +388,7 @@ Partial Public Class frmSales
                         cboApprovers.SelectedIndex = cboApprovers.FindStringExact(flxApprovers.Item(flxApprovers.Rows.Count - 1, "strGroupName"))
                     End If
                 Catch ex As Exception
-
+                    ErrorDialog.Show(ex, Me, False)
                 End Try
 
 
