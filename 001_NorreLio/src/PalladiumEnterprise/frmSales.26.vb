@@ -63,7 +63,12 @@ Partial Public Class frmSales
                         End If
 
                     Catch ex As Exception
-
+                        If btnRecord.Tag <> "Record" Then
+                            If cn.State <> ConnectionState.Closed Then
+                                cn.Close()
+                            End If
+                        End If
+                        Throw
                     End Try
                 Next
 
@@ -225,7 +230,13 @@ Partial Public Class frmSales
                     Next
 
                 Catch ex As Exception
-
+                    Throw
+                Finally
+                    If btnRecord.Tag <> "Record" Then
+                        If cn.State <> ConnectionState.Closed Then
+                            cn.Close()
+                        End If
+                    End If
                 End Try
             End If
 
