@@ -829,7 +829,7 @@ Partial Public Class frmSales
                                                        "tblInvSerialExt.strSerialNumber WHERE tblOrderDocDTSerial.strOrdDocID = @SQDocNumber AND " & _
                                                        "tblOrderDocDTSerial.intLineNo = @SQLineNo ORDER BY tblOrderDocDTSerial.lngID", mSystemVariables.cn)
                     cmdSerialLot.Parameters.AddWithValue("@SQDocNumber", strExistingSOSQNumber)
-                    cmdSerialLot.Parameters.AddWithValue("@SQLineNo", intCount)
+                    cmdSerialLot.Parameters.AddWithValue("@SQLineNo", CInt(flxSales(intCount, 0)))
 
                     oSerialNumbers = New clSerialNumbers
                     Using dr As DataTableReader = JSqlCommand.ExecuteReader(cmdSerialLot)
@@ -1326,8 +1326,8 @@ NewLine:
                                                             End If
 
                                                             objNewSerialLot.SerialLotType = dr(8)
-                                                            objNewSerialLot.DimensionExists = dr(11)
-                                                            objNewSerialLot.Dimension = dr(12)
+                                                            objNewSerialLot.DimensionExists = dr(12)
+                                                            objNewSerialLot.Dimension = dr(13)
                                                             ' "<Multiple>" in column 5 means the line spans
                                                             ' several bins, so each serial keeps the bin from
                                                             ' its ticket. Otherwise the line's single bin in
@@ -1399,8 +1399,9 @@ NewLine:
                     LoadBOMDoc(pickDocNo, "SP")
                 Next
             Else
-                If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
                 Dim DicPickTickets As New Dictionary(Of String, Decimal)
+                Try
+                If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
                 Dim cmdPTOrder As New SqlCommand("SELECT intLineNo, strPartNumber, SUM(decQtyPicked), STUFF((SELECT ',' + A.strPkTkDocID FROM (SELECT intLineNo, strPartNumber, strPkTkDocID " & _
                                                     "FROM tblPickTickets WHERE strOrdDocID = @SQDocID AND bitPicked = 1 AND bitDA = 0) A " & _
                                                     "WHERE A.intLineNo = B.intLineNo AND A.strPartNumber = B.strPartNumber FOR XML PATH('')),1,1,'') AS strPkTkDocID " & _
@@ -1414,6 +1415,16 @@ NewLine:
                     End While
                     drPTOrder.Close()
                 End Using
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me, False)
+                    blnLoadingOrConverting = False
+                    blnIsConvertingDoc = False
+                    Exit Sub
+                Finally
+                    Try
+                        If cn.State <> ConnectionState.Closed Then cn.Close()
+                    Catch : End Try
+                End Try
                 For Each kvpPT In DicPickTickets
                     Dim pickTicket As String = kvpPT.Key.Split("|")(0)
                     Dim partNumber As String = kvpPT.Key.Split("|")(1)
@@ -1481,8 +1492,8 @@ NewLine:
                                                         objNewSerialLot.ExpiryDate = dr(7)
                                                     End If
                                                     objNewSerialLot.SerialLotType = dr(8)
-                                                    objNewSerialLot.DimensionExists = dr(11)
-                                                    objNewSerialLot.Dimension = dr(12)
+                                                    objNewSerialLot.DimensionExists = dr(12)
+                                                    objNewSerialLot.Dimension = dr(13)
                                                     If flxSales(intCount, 5) <> "<Multiple>" Then
                                                         objNewSerialLot.BinID = flxSales(intCount, 84)
                                                         objNewSerialLot.Bin = flxSales(intCount, 5)
