@@ -887,8 +887,8 @@ Partial Public Class frmSales
                                                           "WHERE tblOrderDocPGDTSerial.strOrdPGDocID = @SQDocNumber " &
                                                            " AND tblOrderDocPGDTSerial.intLineNo = @SQLineNo ORDER BY tblOrderDocPGDTSerial.lngID ", cn)
                     cmdSerialLotCollectionLoad.Parameters.AddWithValue("@SQDocNumber", GRVDocNumber)
-                    ' Serials are looked up on the GRV using column 82, the running line number.
-                    cmdSerialLotCollectionLoad.Parameters.AddWithValue("@SQLineNo", flxSales.Item(idxSerialCounter, 82))
+                    ' Serials are looked up on the GRV using column 0, the GRV line number.
+                    cmdSerialLotCollectionLoad.Parameters.AddWithValue("@SQLineNo", flxSales.Item(idxSerialCounter, 0))
 
                     Dim objSerial As clSerialNumber
 
@@ -1590,8 +1590,9 @@ Partial Public Class frmSales
 
             Else
 
-                If cn.State <> ConnectionState.Open Then cn.Open()
                 Dim dicPickTickets As New Dictionary(Of String, Decimal)
+                Try
+                If cn.State <> ConnectionState.Open Then cn.Open()
 
                 ' Runs when no open picking tickets were found. Unlike the query used after the
                 ' ticket dialog, this one does not filter on bitCleared, so picked tickets already
@@ -1613,6 +1614,17 @@ Partial Public Class frmSales
                     Loop
                     drPTQtyList.Close()
                 End Using
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me, False)
+                    blnLoadingOrConverting = False
+                    blnIsConvertingDoc = False
+                    Return
+                Finally
+                    Try
+                        If cn.State <> ConnectionState.Closed Then cn.Close()
+                    Catch
+                    End Try
+                End Try
 
                 For Each objPT As KeyValuePair(Of String, Decimal) In dicPickTickets
                     Dim intLineNo As String = objPT.Key.Split("|")(0)
