@@ -397,7 +397,7 @@ Partial Public Class frmSales
                         cmd.CommandText = "AddEFDInvoiceDetailsForKenya"
                         cmd.CommandType = CommandType.StoredProcedure
                         cmd.Parameters.AddWithValue("InvoiceDoc", kenyaTransacton.OriginalDocNumber)
-                        cmd.Parameters.AddWithValue("TransactionType", IIf(IsNothing(kenyaTransacton.IsInvoice), 0, 1))
+                        cmd.Parameters.AddWithValue("TransactionType", If(kenyaTransacton.IsInvoice, 1, 0))
                         cmd.Parameters.AddWithValue("RequestData", IIf(IsNothing(resonseCode.Request), DBNull.Value, resonseCode.Request))
                         cmd.Parameters.AddWithValue("ResponseData", IIf(IsNothing(resonseCode.Response), DBNull.Value, resonseCode.Response))
                         cmd.Parameters.AddWithValue("QRCode", IIf(IsNothing(resonseCode.QRcode), DBNull.Value, resonseCode.QRcode))
