@@ -383,6 +383,7 @@ Namespace NorreLio.PalladiumEnterprise
                 ProcessReceipt = False
                 Exit Function
             Catch
+                Throw
             End Try
 
             ' Non-deposit receipts are re-linked to the invoice row found by document number,
