@@ -81,6 +81,7 @@ Partial Public Class frmSales
             End Try
             Return False
         Catch
+            Throw
         End Try
 
 
