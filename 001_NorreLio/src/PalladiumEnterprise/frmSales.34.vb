@@ -237,27 +237,30 @@ Partial Public Class frmSales
                 If dr("bitShowImage") = True And IsDBNull(dr("imgImage")) = False Then
                     ' This conversion has no inner Try, so one unreadable item image stops the
                     ' whole fill and the error goes to the caller.
-                    Dim ThumbBitmap As New Bitmap(New System.IO.MemoryStream(DirectCast(dr("imgImage"), Byte())))
-                    dr("imgImage") = ImageHelper.ConvertImage(ThumbBitmap, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                    Using msImage As New System.IO.MemoryStream(DirectCast(dr("imgImage"), Byte())), ThumbBitmap As New Bitmap(msImage)
+                        dr("imgImage") = ImageHelper.ConvertImage(ThumbBitmap, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                    End Using
                 End If
 
                 ' Extended descriptions are stored as HTML. A RichEditControl turns each one into
                 ' plain text for the report.
                 If IsDBNull(dr("strPartExtendedDesc")) = False Then
-                    Dim rich As New RichEditControl
+                    Using rich As New RichEditControl
 
-                    rich.HtmlText = dr("strPartExtendedDesc")
-                    dr("strPartExtendedDesc") = rich.Text
+                        rich.HtmlText = dr("strPartExtendedDesc")
+                        dr("strPartExtendedDesc") = rich.Text
+                    End Using
                 End If
 
                 ' This column is an alias of strPartExtendedDesc in the line query, so it holds
                 ' the same HTML and is converted on its own.
                 If IsDBNull(dr("strExtendedDesc")) = False Then
 
-                    Dim rich As New RichEditControl
+                    Using rich As New RichEditControl
 
-                    rich.HtmlText = dr("strExtendedDesc")
-                    dr("strExtendedDesc") = rich.Text
+                        rich.HtmlText = dr("strExtendedDesc")
+                        dr("strExtendedDesc") = rich.Text
+                    End Using
 
                 End If
 
@@ -269,10 +272,11 @@ Partial Public Class frmSales
             For Each dr As dsSales.tblInvRow In dsSales.tblInv
                 If IsDBNull(dr("strExtendedDesc")) = False Then
 
-                    Dim rich As New RichEditControl
+                    Using rich As New RichEditControl
 
-                    rich.HtmlText = dr("strExtendedDesc")
-                    dr("strExtendedDesc") = rich.Text
+                        rich.HtmlText = dr("strExtendedDesc")
+                        dr("strExtendedDesc") = rich.Text
+                    End Using
 
                 End If
             Next
