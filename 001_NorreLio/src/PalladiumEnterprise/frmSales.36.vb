@@ -31,9 +31,11 @@ Partial Public Class frmSales
             If OptItems = False Then Exit Function
 
             Dim OptDialog As New frmOptDocLines(frmOptDocLines.LoadType.Sales, blnMandatory)
+            Dim rowMap As New System.Collections.Generic.List(Of Integer)
 
             For i As Integer = 1 To flxSales.Rows.Count - 1
                 If Len(CStr(flxSales(i, 1))) > 0 Then
+                    rowMap.Add(i)
                     With OptDialog.flxOptional.Rows.Add
                         ' Dialog columns 2 to 13 map to sales columns 24 to 35, an offset of 22;
                         ' for example, dialog column 5 holds sales column 27.
@@ -73,70 +75,71 @@ Partial Public Class frmSales
 
             If result = Windows.Forms.DialogResult.OK Then
 
-                ' Dialog row i is written back to sales row i by position, not by line number.
+                ' Dialog row i is written back to the sales row it was built from.
                 For i As Integer = 1 To OptDialog.flxOptional.Rows.Count - 1
                     If Len(CStr(OptDialog.flxOptional(i, 1))) > 0 Then
+                        Dim s As Integer = rowMap(i - 1)
                         ' An empty dialog cell becomes an empty string in the grid rather than
                         ' Nothing.
                         If OptDialog.flxOptional(i, 2) Is Nothing Then
-                            flxSales(i, 24) = ""
+                            flxSales(s, 24) = ""
                         Else
-                            flxSales(i, 24) = CStr(OptDialog.flxOptional(i, 2))
+                            flxSales(s, 24) = CStr(OptDialog.flxOptional(i, 2))
                         End If
                         If OptDialog.flxOptional(i, 3) Is Nothing Then
-                            flxSales(i, 25) = ""
+                            flxSales(s, 25) = ""
                         Else
-                            flxSales(i, 25) = CStr(OptDialog.flxOptional(i, 3))
+                            flxSales(s, 25) = CStr(OptDialog.flxOptional(i, 3))
                         End If
                         If OptDialog.flxOptional(i, 4) Is Nothing Then
-                            flxSales(i, 26) = ""
+                            flxSales(s, 26) = ""
                         Else
-                            flxSales(i, 26) = CStr(OptDialog.flxOptional(i, 4))
+                            flxSales(s, 26) = CStr(OptDialog.flxOptional(i, 4))
                         End If
                         If OptDialog.flxOptional(i, 5) Is Nothing Then
-                            flxSales(i, 27) = ""
+                            flxSales(s, 27) = ""
                         Else
-                            flxSales(i, 27) = CStr(OptDialog.flxOptional(i, 5))
+                            flxSales(s, 27) = CStr(OptDialog.flxOptional(i, 5))
                         End If
                         If OptDialog.flxOptional(i, 6) Is Nothing Then
-                            flxSales(i, 28) = ""
+                            flxSales(s, 28) = ""
                         Else
-                            flxSales(i, 28) = CStr(OptDialog.flxOptional(i, 6))
+                            flxSales(s, 28) = CStr(OptDialog.flxOptional(i, 6))
                         End If
                         If OptDialog.flxOptional(i, 7) Is Nothing Then
-                            flxSales(i, 29) = ""
+                            flxSales(s, 29) = ""
                         Else
-                            flxSales(i, 29) = CStr(OptDialog.flxOptional(i, 7))
+                            flxSales(s, 29) = CStr(OptDialog.flxOptional(i, 7))
                         End If
                         If OptDialog.flxOptional(i, 8) Is Nothing Then
-                            flxSales(i, 30) = ""
+                            flxSales(s, 30) = ""
                         Else
-                            flxSales(i, 30) = CStr(OptDialog.flxOptional(i, 8))
+                            flxSales(s, 30) = CStr(OptDialog.flxOptional(i, 8))
                         End If
                         If OptDialog.flxOptional(i, 9) Is Nothing Then
-                            flxSales(i, 31) = ""
+                            flxSales(s, 31) = ""
                         Else
-                            flxSales(i, 31) = CStr(OptDialog.flxOptional(i, 9))
+                            flxSales(s, 31) = CStr(OptDialog.flxOptional(i, 9))
                         End If
                         If OptDialog.flxOptional(i, 10) Is Nothing Then
-                            flxSales(i, 32) = ""
+                            flxSales(s, 32) = ""
                         Else
-                            flxSales(i, 32) = CStr(OptDialog.flxOptional(i, 10))
+                            flxSales(s, 32) = CStr(OptDialog.flxOptional(i, 10))
                         End If
                         If OptDialog.flxOptional(i, 11) Is Nothing Then
-                            flxSales(i, 33) = ""
+                            flxSales(s, 33) = ""
                         Else
-                            flxSales(i, 33) = CStr(OptDialog.flxOptional(i, 11))
+                            flxSales(s, 33) = CStr(OptDialog.flxOptional(i, 11))
                         End If
                         If OptDialog.flxOptional(i, 12) Is Nothing Then
-                            flxSales(i, 34) = ""
+                            flxSales(s, 34) = ""
                         Else
-                            flxSales(i, 34) = CStr(OptDialog.flxOptional(i, 12))
+                            flxSales(s, 34) = CStr(OptDialog.flxOptional(i, 12))
                         End If
                         If OptDialog.flxOptional(i, 13) Is Nothing Then
-                            flxSales(i, 35) = ""
+                            flxSales(s, 35) = ""
                         Else
-                            flxSales(i, 35) = CStr(OptDialog.flxOptional(i, 13))
+                            flxSales(s, 35) = CStr(OptDialog.flxOptional(i, 13))
                         End If
                     End If
                 Next
@@ -166,9 +169,10 @@ Partial Public Class frmSales
                         End If
                         cmd.CommandText = strSQL
 
-                        ' Every grid row is updated, not only those shown in the dialog, and the
-                        ' twelve line fields come from columns 24 to 35.
+                        ' Every filled grid row is updated, and the twelve line fields come from
+                        ' columns 24 to 35.
                         For r As Integer = 1 To flxSales.Rows.Count - 1
+                            If Len(CStr(flxSales(r, 1))) = 0 Then Continue For
                             ' The same parameter names are added on each pass, so the previous
                             ' row's parameters must be cleared first.
                             cmd.Parameters.Clear()
