@@ -733,7 +733,7 @@ Partial Public Class frmSales
                                                  & "FROM tblOrderDocDADTBin " _
                                                  & "Where strOrdDADocID = @SQstrOrdDADocID AND intLineNo = @SQintLineNo AND lngBinId = @SQlngBinId", cn)
                         cmd7.Parameters.AddWithValue("@SQstrOrdDADocID", strExistingDANumber)
-                        cmd7.Parameters.AddWithValue("@SQintLineNo", i)
+                        cmd7.Parameters.AddWithValue("@SQintLineNo", CType(flxSales.Item(i, 82), Integer))
                         cmd7.Parameters.AddWithValue("@SQlngBinId", CType(arrbni(n), Long))
 
 
@@ -761,7 +761,7 @@ Partial Public Class frmSales
                     Else
                         Dim cmd7 As New SqlCommand("SELECT decQty FROM tblOrderDocDADTBin Where strOrdDADocID = @SQstrOrdDADocID AND intLineNo = @SQintLineNo AND lngBinId = @SQlngBinId", cn)
                         cmd7.Parameters.AddWithValue("@SQstrOrdDADocID", strExistingDANumber)
-                        cmd7.Parameters.AddWithValue("@SQintLineNo", i)
+                        cmd7.Parameters.AddWithValue("@SQintLineNo", CType(flxSales.Item(i, 82), Integer))
                         cmd7.Parameters.AddWithValue("@SQlngBinId", CType(arrbni(n), Long))
                         ' ExecuteScalar returns Nothing when no row matches, and CType of Nothing
                         ' to Decimal gives 0.
