@@ -236,10 +236,12 @@ Partial Public Class frmSales
 
             flxSales.Redraw = False
             Dim intLineNumber As Integer = 0
-            Dim bln_DelCostAddded As Boolean = False
+            ' Delivery costs are taken from the first DA that has them only, so converting
+            ' several DAs with delivery costs does not repeat them.
+            Dim strDelCostDA As String = ""
 
             For Each datatablerow As DataRow In ds.Tables("Detail").Rows
-                If datatablerow.Item("bitDelCost") = False Or (datatablerow.Item("bitDelCost") = True And bln_DelCostAddded = False) Then
+                If datatablerow.Item("bitDelCost") = False Or strDelCostDA = "" Or strDelCostDA = CStr(datatablerow.Item("strOrdDADocID")) Then
                     ' The grid row is added before the line type is checked. A delivery-cost line
                     ' goes into dtDeliveryCosts and its grid row is removed again.
                     Dim r As Row = flxSales.Rows.Add
@@ -256,6 +258,7 @@ Partial Public Class frmSales
                             dtDeliveryCosts.Rows.Add(True, datatablerow.Item("strPartNumber"), datatablerow.Item("strPartDesc"), datatablerow.Item("decEaIncTaxF"), datatablerow.Item("strTaxCode"), datatablerow.Item("intBillingMethod"))
                         End If
                         flxSales.Rows.Remove(flxSales.Rows.Count - 1)
+                        strDelCostDA = CStr(datatablerow.Item("strOrdDADocID"))
                     Else
                         intLineNumber += 1
                         ' Column 0 keeps the source DA line number, which can repeat between DAs.
@@ -439,13 +442,6 @@ Partial Public Class frmSales
                         r.Item(90) = datatablerow.Item("intLineNo")
                         '*********************************************************************************************
 
-                        '*********************************************************************************************
-                        '* Set var to stop repeats of Del Cost (occurs when multiple DAs with Del Costs
-                        '* selected and converted).
-                        '*********************************************************************************************
-                        If datatablerow.Item("bitDelCost") = True And bln_DelCostAddded = False Then bln_DelCostAddded = True
-                        '*********************************************************************************************
-
                         If Not IsDBNull(datatablerow.Item("uidTransactionFieldID")) Then r.Item(79) = System.Guid.Parse(datatablerow.Item("uidTransactionFieldID").ToString) Else r.Item(79) = System.Guid.NewGuid
                         ' Column 80 is set only when the DA line has a container item.
                         If Not IsDBNull(datatablerow.Item("uidContainerItem")) Then r.Item(80) = datatablerow.Item("uidContainerItem")
@@ -507,7 +503,7 @@ Partial Public Class frmSales
 
                                     ' In DA accrual mode during a conversion, a serial of type 0
                                     ' that has last-document data is taken only when that document
-                                    ' equals strExistingDANumber. Every other serial is taken
+                                    ' equals this line's own DA. Every other serial is taken
                                     ' unconditionally. In both cases the quantity is reduced by
                                     ' what has already been invoiced, and a serial with a
                                     ' remaining quantity of zero or less is dropped.
@@ -524,7 +520,7 @@ Partial Public Class frmSales
                                             Dim strOrderDoc As String = CStr(dr(10)).Substring(1)
                                             Dim lngStatus As Integer = CInt(strDoc.Substring(0, 1))
 
-                                            If StrComp(strOrderDoc, strExistingDANumber, CompareMethod.Text) = 0 Then
+                                            If StrComp(strOrderDoc, CStr(datatablerow.Item("strOrdDADocID")), CompareMethod.Text) = 0 Then
                                                 If strDoc.Length > 0 Then
                                                     ' LastDoc stays unset only when the status is 2 and
                                                     ' the last document is this same DA line's document.
