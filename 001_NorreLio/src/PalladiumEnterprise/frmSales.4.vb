@@ -99,6 +99,8 @@ Namespace NorreLio.PalladiumEnterprise
                             'load the next document
                             LoadDocument(strDocNo)
                     End Select
+                    'Load revision history
+                    GetRevisionDetails()
                     'set attachments
                     Try
                         Global.Palladium.Controls.General.SetExistingFiles(strTempGuid, NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString, btnFiles, My.Resources.Paperclip.ToBitmap, My.Resources.PaperclipHot.ToBitmap)
