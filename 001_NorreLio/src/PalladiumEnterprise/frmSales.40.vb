@@ -1504,8 +1504,8 @@ FoundPart:
                                                                 oSerial.ExpiryDate = CDate(dtr2(7))
                                                             End If
                                                             oSerial.SerialLotType = CInt(dtr2(8))
-                                                            oSerial.DimensionExists = CBool(dtr2(11))
-                                                            oSerial.Dimension = CStr(dtr2(12))
+                                                            oSerial.DimensionExists = CBool(dtr2(12))
+                                                            oSerial.Dimension = CStr(dtr2(13))
                                                             'Bin candidate.'
                                                             If CStr(flxSales(irow, 5)) <> "<Multiple>" Then
                                                                 oSerial.BinID = CLng(flxSales(irow, 84))
