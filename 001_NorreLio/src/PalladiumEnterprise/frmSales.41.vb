@@ -110,10 +110,10 @@ Partial Public Class frmSales
 
                     strTemp = ""
 
-                    ' Address block: customer number, street lines and suburb each on their own
+                    ' Address block: customer description, street lines and suburb each on their own
                     ' line, then city and province on one line separated by two spaces, then
                     ' postal code and country on new lines.
-                    If Len(CStr(.Item("strCustNumber"))) > 0 Then strTemp = CStr(.Item("strCustNumber")) & vbCrLf
+                    If Len(CStr(.Item("strCustDesc"))) > 0 Then strTemp = CStr(.Item("strCustDesc")) & vbCrLf
                     If Len(CStr(.Item("strStreet1"))) > 0 Then strTemp = strTemp & CStr(.Item("strStreet1")) & vbCrLf
                     If Len(CStr(.Item("strStreet2"))) > 0 Then strTemp = strTemp & CStr(.Item("strStreet2")) & vbCrLf
                     If Not IsDBNull(.Item("strSuburb")) Then
