@@ -109,9 +109,9 @@ Partial Public Class frmSales
 
                 txtCustNumber.Text = CStr(rsSales("strCustNumber"))
                 CustName = ""
-                ' The first address line is the customer number, not the name. The delivery
-                ' location lookup after the load reads this first line.
-                If Len(CStr(rsSales("strCustNumber"))) > 0 Then CustName = CStr(rsSales("strCustNumber")) & vbCrLf
+                ' The first address line is the customer name. The delivery location lookup
+                ' after the load reads this first line.
+                If Len(CStr(rsSales("strCustDesc"))) > 0 Then CustName = CStr(rsSales("strCustDesc")) & vbCrLf
                 If Len(CStr(rsSales("strStreet1"))) > 0 Then CustName = CustName & CStr(rsSales("strStreet1")) & vbCrLf
                 If Len(CStr(rsSales("strStreet2"))) > 0 Then CustName = CustName & CStr(rsSales("strStreet2")) & vbCrLf
                 If Not (IsDBNull(rsSales("strSuburb"))) AndAlso Len(CStr(rsSales("strSuburb"))) > 0 Then CustName = CustName & CStr(rsSales("strSuburb")) & vbCrLf
