@@ -92,8 +92,8 @@ Partial Public Class frmSales
                     blnAbnormalexit = True
                     Exit Sub
                 End If
-                ' Expects a user selected in the list; any exception lands in the Catch below.
-                If clUs.Item(frmAuth.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(frmAuth.txtPassword.Text) = True Then
+                ' With no user selected the attempt counts as a failure; any exception lands in the Catch below.
+                If frmAuth.lvwUsers.SelectedItems.Count > 0 AndAlso clUs.Item(frmAuth.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(frmAuth.txtPassword.Text) = True Then
                     Exit Do
                 Else
                     ' The loop repeats until a password matches or the dialog is cancelled.
@@ -128,6 +128,8 @@ Partial Public Class frmSales
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
             flxSales.Focus()
+        Finally
+            frmAuth.Dispose()
         End Try
     End Sub
     Friend Sub SetVATNumber(Optional ByVal blnAdjustMode As Boolean = False)
