@@ -173,8 +173,8 @@ Partial Public Class frmSales
                                                 If Not IsNothing(drInv.Item("IsPromotionalPrice")) AndAlso
                                                    drInv.Item("IsPromotionalPrice") = True AndAlso
                                                    Not IsNothing(drInv.Item("PromotionalPrice")) AndAlso
-                                                   Not String.IsNullOrWhiteSpace(drInv.Item("PromotionalStartDate")) AndAlso
-                                                   Not String.IsNullOrWhiteSpace(drInv.Item("PromotionalEndDate")) AndAlso
+                                                   Not String.IsNullOrWhiteSpace(Convert.ToString(drInv.Item("PromotionalStartDate"))) AndAlso
+                                                   Not String.IsNullOrWhiteSpace(Convert.ToString(drInv.Item("PromotionalEndDate"))) AndAlso
                                                    Convert.ToDateTime(dtpDocDate.Value) >= Convert.ToDateTime(drInv.Item("PromotionalStartDate")) AndAlso
                                                    Convert.ToDateTime(dtpDocDate.Value) <= Convert.ToDateTime(drInv.Item("PromotionalEndDate")) Then
                                                     decUnitPrice = Convert.ToDecimal(drInv.Item("PromotionalPrice"))
@@ -206,7 +206,9 @@ Partial Public Class frmSales
                             flxSales(rvc, 57) = False
                             flxSales(rvc, 58) = 0D
                             flxSales(rvc, 59) = 0D
-                        Catch
+                        Catch ex As Exception
+                            ErrorDialog.Show(ex, Me)
+                            Continue For
                         Finally
                             Try
                                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -214,8 +216,8 @@ Partial Public Class frmSales
 
                             End Try
                         End Try
-                        ' This runs even when the price query for the row failed, because the
-                        ' Catch above is empty. Totals must be re-enabled before the replayed
+                        ' This is skipped when the price query for the row failed, because the
+                        ' Catch above moves on to the next row. Totals must be re-enabled before the replayed
                         ' edits so they recalculate the line.
                         blnDontCalcTotals = False
                         ' This replays an edit of column 9, one of the columns just reset, so the
@@ -255,6 +257,7 @@ Partial Public Class frmSales
 
         If DefaultOptions.IsESDEnabled = True AndAlso DefaultOptions.ESDCountry = CountryTeleCodesEnum.Kenya.ToString AndAlso kenyaTaxHelper.kenyaESDSettings.KenyaConfigurationType = 2 Then
             If TransactionType = SalesType.Invoice Or TransactionType = SalesType.SalesOrder Then
+                Try
                 If cn.State <> ConnectionState.Open Then cn.Open()
                 Dim CmdCustTPIn As New SqlCommand("SELECT ISNULL(strKenyaCustPin,'') FROM tblCustomers WHERE strCustName = @SQCustomer", cn)
                 CmdCustTPIn.Parameters.AddWithValue("@SQCustomer", strCustName)
@@ -265,6 +268,15 @@ Partial Public Class frmSales
                     MessageBox.Show("Customer TPIN is required." & Chr(13) & Chr(10) & "Please Include a TPIN Number within the Customer Masterfile.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
                 End If
+                Catch ex As Exception
+                    ErrorDialog.Show(ex, Me)
+                    Return False
+                Finally
+                    Try
+                        If cn.State <> ConnectionState.Closed Then cn.Close()
+                    Catch
+                    End Try
+                End Try
             End If
         End If
         Return True
