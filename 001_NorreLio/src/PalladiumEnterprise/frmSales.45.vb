@@ -138,8 +138,8 @@ Partial Public Class frmSales
                                                 ' only when bitRoundUp is set. Example: 25 sold at
                                                 ' 10 per container gives 2.5, so 2, or 3 with
                                                 ' round-up. A zero decQuantity throws here; the
-                                                ' empty Catch after the loops then ends gathering,
-                                                ' and the rows collected so far still go on.
+                                                ' Catch after the loops then reports the error,
+                                                ' and nothing is shown or added.
                                                 Dim DecCalc As Decimal = (decNumberOfRows / CDec(dr1("decQuantity")))
                                                 decRowsToAdd += Math.Truncate(DecCalc)
                                                 If DecCalc - Math.Truncate(DecCalc) > 0 Then
@@ -199,6 +199,8 @@ Partial Public Class frmSales
                     End If
 
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Return False
                 Finally
                     Try
                         ' Closes the connection in every case, even when it was already open on
@@ -397,8 +399,10 @@ Partial Public Class frmSales
                     End Try
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 btnCheckContainers.Tag = ""
+                frmItemContainers.Dispose()
             End Try
         End If
     End Function
