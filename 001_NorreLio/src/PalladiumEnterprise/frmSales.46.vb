@@ -172,7 +172,7 @@ Partial Public Class frmSales
                                 'Change the Line to a delivery tax line
                                 Dim oInventoryExemptions As New clTaxExemptions
                                 Dim cmdGS7 As New SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn)
-                                cmdGS7.Parameters.AddWithValue("@SQPart", CStr(drDeliveryMethod("strPartNumber")))
+                                cmdGS7.Parameters.AddWithValue("@SQPart", CStr(strPartNumber))
                                 Using drinvex As SqlDataReader = cmdGS7.ExecuteReader
                                     While drinvex.Read = True
                                         oInventoryExemptions.Add(CStr(drinvex.Item(0)))
@@ -354,6 +354,7 @@ Partial Public Class frmSales
                     End Try
 
                 End If
+                If cn.State <> ConnectionState.Closed Then cn.Close()
             End If
 
         End If
