@@ -344,6 +344,7 @@ Partial Public Class frmSales
                             cmdUpdateAuditTrail.Parameters.AddWithValue("@strInvDocID", txtDocNumber.Text)
                             cmdUpdateAuditTrail.ExecuteNonQuery()
                         End If
+                        Return True
                     Else
                         Throw New InvalidUserOperationException("Connection to DawnWing has failed. Please try again.")
                     End If
