@@ -84,7 +84,7 @@ Partial Public Class frmSales
                         Try
                             '' Log in to the ERP system.
                             objContext.Login(strERPUser, strERPPassword)
-                            syncData = False
+                            syncData = True
                             Dim sValue As Value
                             '' Use the GetSchema command of the web service to retrieve references to parameters and field identifiers of Sales Invoice form.
                             Dim results As SO301000Content = objContext.SO301000GetSchema
@@ -97,7 +97,7 @@ Partial Public Class frmSales
                             Dim sDescription As Value = CreateValue(txtDocNumber.Text, results.OrderSummary.Description)
                             Dim sPONumber As Value = CreateValue("OPTIONAL", results.OrderSummary.CustomerOrder)
                             ' The date is always sent as MM/dd/yyyy, whatever the current culture.
-                            Dim sOrderDate As Value = CreateValue(dtpDocDate.Value.ToString("MM/dd/yyyy"), results.OrderSummary.Date)
+                            Dim sOrderDate As Value = CreateValue(dtpDocDate.Value.ToString("MM/dd/yyyy", Global.System.Globalization.CultureInfo.InvariantCulture), results.OrderSummary.Date)
                             '' Build array of instructions for inserting values into fields, including populating the details grid.
                             Dim commands(12 + ((flxSales.Rows.Count - 1) * 7) - 1 - 1) As [Command]
                             commands(0) = sDocType
@@ -115,6 +115,11 @@ Partial Public Class frmSales
                                 ' CStr of an empty cell compares equal to Nothing, so rows with no
                                 ' inventory ID are skipped entirely.
                                 If Not CStr(flxSales(X, 1)) = Nothing Then
+                                    ' NewRow goes only between lines, never after the last one.
+                                    If X1 > 7 Then
+                                        commands(X1) = results.DocumentDetails.ServiceCommands.NewRow
+                                        X1 += 1
+                                    End If
                                     commands(X1) = CreateValue(CStr(flxSales(X, 1)), results.DocumentDetails.InventoryID)
                                     X1 += 1
                                     commands(X1) = CreateValue(CStr(flxSales(X, 4)), results.DocumentDetails.Quantity)
@@ -134,12 +139,6 @@ Partial Public Class frmSales
                                         commands(X1) = CreateValue(CStr(flxSales(X, 11)), results.DocumentDetails.TaxCategory)
                                         X1 += 1
                                     End If
-                                    ' NewRow goes only between lines, never after the last one.
-                                    ' The array size depends on this.
-                                    If Not X = flxSales.Rows.Count - 1 Then
-                                        commands(X1) = results.DocumentDetails.ServiceCommands.NewRow
-                                        X1 += 1
-                                    End If
                                 End If
                             Next
                             ' After Save, the summary fields are listed so the submit result
@@ -154,6 +153,7 @@ Partial Public Class frmSales
                             X1 += 1
                             commands(X1) = results.OrderSummary.OrderTotal
                             X1 += 1
+                            ReDim Preserve commands(X1 - 1)
                             '' Perform the update to insert the values into second tier of the Combined sales order entry screen and retrieve updated schema.
                             results = objContext.SO301000Submit(commands)(0)
                             MessageBox.Show("Sales Invoice data passed to Acumatica successfully." & Environment.NewLine &
@@ -215,7 +215,9 @@ Partial Public Class frmSales
     ''' </summary>
     Public Function CustomerDatavalidationForEnviron()
         Dim blnEnviron, blnSales, blnOrder As Boolean
+        Dim blnOpen As Boolean = False
         Try
+            blnOpen = (cn.State = ConnectionState.Open)
             If Not cn.State = ConnectionState.Open Then cn.Open()
             Dim cmdDelMethodsChecks As New SqlCommand("SELECT bitEnableEnviron, bitSalesInvoice, bitSalesOrder, strCourierOpt FROM tblDeliveryMethods WHERE strDelMethodCode = @SQstrDelCode", cn)
             cmdDelMethodsChecks.Parameters.AddWithValue("@SQstrDelCode", cboDelMethods.SelectedItem)
@@ -236,29 +238,27 @@ Partial Public Class frmSales
             If blnEnviron = True AndAlso ((TransactionType = SalesType.SalesOrder And blnOrder) Or (TransactionType = SalesType.Invoice And blnSales)) Then
                 '' Validation for Customer Data, Customer Name,Customer Street1,Customer City,Customer PostalCode,Customer Phone none of this fields should be null when Courier will be Enabled.
                 If Not cn.State = ConnectionState.Open Then cn.Open()
-                Dim strCustDesc As String
-                Dim strAddress1 As String
+                Dim strCustDesc As String = ""
+                Dim strAddress1 As String = ""
                 Dim strAddress2 As String = ""
                 Dim strSurburb As String = ""
-                Dim strCity As String
-                Dim strCode As String
-                Dim strPhone As String
+                Dim strCity As String = ""
+                Dim strCode As String = ""
+                Dim strPhone As String = ""
                 Dim cmdCust As New SqlCommand("SELECT strCustName, strCustDesc, strStreet1, strStreet2, strSuburb, strCity, strProvince, strPostal, strCountry, strPhone FROM tblCustomers WHERE strCustName = @SQCustID", cn)
                 cmdCust.Parameters.AddWithValue("@SQCustID", txtCustNumber.Text)
                 ' When several rows match, the last one wins. When none match, the strings stay
-                ' Nothing, Trim throws, and the empty Catch ends the check with no message. A NULL
-                ' column read through CStr ends the same way.
+                ' blank and every field is reported. A NULL column reads as blank.
                 Using rdrCust As DataTableReader = JSqlCommand.ExecuteReader(cmdCust)
                     While rdrCust.Read
-                        strCustDesc = CStr(rdrCust("strCustDesc"))
-                        strAddress1 = CStr(rdrCust("strStreet1"))
+                        strCustDesc = rdrCust("strCustDesc").ToString()
+                        strAddress1 = rdrCust("strStreet1").ToString()
                         strAddress2 = rdrCust("strStreet2").ToString()
-                        strSurburb = rdrCust("strSuburb").ToString() & " " & CStr(rdrCust("strCity"))
-                        ' City and province are joined. A blank city with province "X" gives " X",
-                        ' which trims to length 1, so City is reported only when both are blank.
-                        strCity = CStr(rdrCust("strCity")) & " " & CStr(rdrCust("strProvince"))
-                        strCode = CStr(rdrCust("strPostal"))
-                        strPhone = CStr(rdrCust("strPhone"))
+                        strSurburb = rdrCust("strSuburb").ToString() & " " & rdrCust("strCity").ToString()
+                        ' Only the city itself is checked; the province is not part of it.
+                        strCity = rdrCust("strCity").ToString()
+                        strCode = rdrCust("strPostal").ToString()
+                        strPhone = rdrCust("strPhone").ToString()
                     End While
                     rdrCust.Close()
                 End Using
@@ -307,6 +307,11 @@ Partial Public Class frmSales
                 End If
             End If
         Catch ex As Exception
+        Finally
+            Try
+                If Not blnOpen Then If Not cn.State = ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
         End Try
     End Function
 #End Region
@@ -348,7 +353,8 @@ Partial Public Class frmSales
                 strLoc = cmdExtInvLoc.ExecuteScalar()
             End If
 
-        Catch
+        Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If Not blnOpen Then If Not cn.State = ConnectionState.Closed Then cn.Close()
