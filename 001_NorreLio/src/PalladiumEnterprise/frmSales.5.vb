@@ -59,7 +59,7 @@ Partial Public Class frmSales
                     ' lngEntID as (MAX existing lngEntID, or 0 when the table is empty) plus
                     ' ROW_NUMBER. For example, with a current maximum of 57 and one source row,
                     ' the new header gets 58. If the document number matched two source rows, they
-                    ' would get 58 and 59. Every header is written with intRevisionNumber 1. Its
+                    ' would get 58 and 59. Every header gets the picked revision number. Its
                     ' dteRevisionDate is the source row's dteSystemDate, not the current time, and
                     ' strUserCreated is the source strUserName. If TransactionType matches none of
                     ' the five types, no command runs and an empty transaction is committed.
@@ -80,7 +80,7 @@ Partial Public Class frmSales
                                         "[bitReserved],[strCurrency],[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange],[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7]," & _
                                         "[strField8],[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],[dteField13],[dteField14],[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID]," & _
                                         "[strStatusTypeCode],[strCNReasonCode],[bitBookmark],[dteSystemDateTime],[strPaidBy],[intSentDoc],[strVAT],[strDelMethodCode],[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF]," & _
-                                        "[strDeliveryCostFormatted],1,[dteSystemDate],[strUserName],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,1 FROM [dbo].[tblInvoiceDoc] " & _
+                                        "[strDeliveryCostFormatted],@SQRevNumber,[dteSystemDate],[strUserName],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,1 FROM [dbo].[tblInvoiceDoc] " & _
                                         "WHERE [strInvDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
@@ -98,23 +98,25 @@ Partial Public Class frmSales
                                 "[strInvField4],[strInvField5],[strInvField6],[strLineField1],[strLineField2],[strLineField3],[strLineField4],[strLineField5],[strLineField6],[strLineField7],[strLineField8],[strLineField9],[strLineField10]," & _
                                 "[strLineField11],[strLineField12],[decLineDiscPerc],[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],[decStandardCost],[decLastPPUnit],dt.[strSalesName],[decCOGS],[decSOQty]," & _
                                 "[decSOQtyRemain],[strPartExtendedDesc],[decItemWeight],[decVolumetricWeight],[bitContainerItem],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,1,dt.[uidTransactionFieldID] FROM [dbo].[tblInvoiceDocDT] " & _
-                                "dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvDocID] = rev.[strInvDocID] WHERE dt.[strInvDocID] = @SQstrDocNumber ",
+                                "dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber WHERE dt.[strInvDocID] = @SQstrDocNumber ",
                                 cn, sqTran)
 
                         'New parameters must be added for each query to allow the revision button strings to find the data
 
                         sqINVHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqINVHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         ' Invoice lines come from tblInvoiceDocDT. Cost columns (decStandardCost,
                         ' decLastPPUnit, decCOGS) and sales-order quantities are copied. The buy,
                         ' remaining-quantity and strOrdSODocID columns are stored as NULL, and
                         ' intStatus is always 1. The header for this branch reads tblInvoiceDoc
                         ' and is tagged intModule 1.
                         sqINVDT.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqINVDT.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
 
                         'Executes the queries to display the new revisioned invoice header and detail
                         sqINVHead.ExecuteNonQuery()
                         ' The detail insert must run after the header insert. It gets lngEntID by
-                        ' joining tblInvoiceDocREV on the document number. The header row just
+                        ' joining tblInvoiceDocREV on the document and revision number. The header row just
                         ' written is visible to it only because both commands share the same
                         ' connection and transaction. If no revision header exists for the number,
                         ' the inner join yields no rows and no lines are copied.
@@ -135,7 +137,7 @@ Partial Public Class frmSales
                                         "[decSubTotal],[decVAT],[decTotal],NULL,NULL,NULL,[strNotes],[bitPrinted],[bitEmailed],NULL,NULL,[strSalesName],[strAddInfo],NULL,[strCurrency],[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange]," & _
                                         "[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8],[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted]," & _
                                         "[strTotFormatted],[dteField13],[dteField14],[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID],[strStatusTypeCode],[strCNReasonCode],[bitBookmark],NULL,NULL,NULL,NULL,[strDelMethodCode]," & _
-                                        "[decTotalWeight],[decTotalVolWeight], [decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted], 1, [dteSystemDate],[strUserName],[bitIsRepair],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,[bitCleared],NULL,NULL,NULL,2" & _
+                                        "[decTotalWeight],[decTotalVolWeight], [decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted], @SQRevNumber, [dteSystemDate],[strUserName],[bitIsRepair],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,[bitCleared],NULL,NULL,NULL,2" & _
                                         " FROM [dbo].[tblOrderDoc] WHERE [strOrdDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
@@ -151,11 +153,12 @@ Partial Public Class frmSales
                                         "[decLineTotInc],[strTaxCode],	[imgTaxObj],dt.[strCurrency],dt.[bitIsForeign],[decPriceEaExcF],[decLineTotExcF],[decLineTaxAmtF],[decEaIncTaxF],[decTotIncTaxF],[strInvField1],[strInvField2],[strInvField3],[strInvField4],[strInvField5]," & _
                                         "[strInvField6],[strLineField1],[strLineField2],[strLineField3],[strLineField4],[strLineField5],[strLineField6],[strLineField7],[strLineField8],[strLineField9],[strLineField10],[strLineField11],[strLineField12],[decLineDiscPerc]," & _
                                         "[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],NULL,NULL,dt.[strSalesName],NULL,NULL,NULL,[strPartExtendedDesc],[decItemWeight],[decVolumetricWeight],[bitContainerItem],NULL,NULL,NULL,NULL,NULL,NULL,[decStockQtyRemain],[decBuyoutCost],NULL, 1, dt.[uidTransactionFieldID]" & _
-                                        "FROM [dbo].[tblOrderDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdDocID] = rev.[strInvDocID] WHERE dt.[strOrdDocID] = @SQstrDocNumber ",
+                                        "FROM [dbo].[tblOrderDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber WHERE dt.[strOrdDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
                         'New parameters must be added for each query to allow the revision button strings to find the data
                         sqSOHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqSOHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         ' Sales orders are read from tblOrderDoc and tblOrderDocDT by strOrdDocID,
                         ' and that value is stored in the revision's strInvDocID column. The
                         ' header is tagged intModule 2. Invoice-only header fields such as
@@ -164,12 +167,13 @@ Partial Public Class frmSales
                         ' decSOQtyRemain are stored as NULL, while decStockQtyRemain and
                         ' decBuyoutCost are copied.
                         sqSODt.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqSODt.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
 
                         'Executes the queries to display the new revisioned sales order header and detail
                         sqSOHead.ExecuteNonQuery()
                         ' As with the invoice branch, the detail must run second. It takes
                         ' rev.lngEntID from the header rows already in tblInvoiceDocREV for this
-                        ' document number.
+                        ' document and revision number.
                         sqSODt.ExecuteNonQuery()
 
                     ElseIf TransactionType = SalesType.Quote Then
@@ -187,7 +191,7 @@ Partial Public Class frmSales
                                         "[decSubTotal],[decVAT],[decTotal],NULL,NULL,NULL,[strNotes],[bitPrinted],[bitEmailed],NULL,NULL,[strSalesName],[strAddInfo],NULL,[strCurrency],[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange]," & _
                                         "[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8],[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted]," & _
                                         "[strTotFormatted],[dteField13],[dteField14],[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID],[strStatusTypeCode],[strCNReasonCode],[bitBookmark],NULL,NULL,NULL,NULL,[strDelMethodCode]," & _
-                                        "[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted], 1, [dteSystemDate],[strUserName],[bitIsRepair],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,[bitCleared],NULL,NULL,NULL,3 FROM [dbo].[tblOrderDoc] " & _
+                                        "[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted], @SQRevNumber, [dteSystemDate],[strUserName],[bitIsRepair],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,[bitCleared],NULL,NULL,NULL,3 FROM [dbo].[tblOrderDoc] " & _
                                         "WHERE [strOrdDocID]  = @SQstrDocNumber ",
                                         cn, sqTran)
 
@@ -202,18 +206,20 @@ Partial Public Class frmSales
                                         "[decLineTaxAmt],[decPriceEaInc],[decLineTotInc],[strTaxCode], [imgTaxObj],dt.[strCurrency],dt.[bitIsForeign],[decPriceEaExcF],[decLineTotExcF],[decLineTaxAmtF],[decEaIncTaxF],[decTotIncTaxF],[strInvField1],[strInvField2],[strInvField3]," &
                                         "[strInvField4],[strInvField5],[strInvField6],[strLineField1],[strLineField2],[strLineField3],[strLineField4],[strLineField5],[strLineField6],[strLineField7],[strLineField8],[strLineField9],[strLineField10]," &
                                         "[strLineField11],[strLineField12],[decLineDiscPerc],[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],NULL,NULL,dt.[strSalesName],NULL,NULL,NULL,[strPartExtendedDesc],[decItemWeight]," &
-                                        "[decVolumetricWeight],[bitContainerItem], NULL,NULL,NULL,NULL,NULL,NULL,[decStockQtyRemain],[decBuyoutCost],NULL, 1, dt.[uidTransactionFieldID] FROM [dbo].[tblOrderDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdDocID] = rev.[strInvDocID]  WHERE dt.[strOrdDocID] = @SQstrDocNumber ",
+                                        "[decVolumetricWeight],[bitContainerItem], NULL,NULL,NULL,NULL,NULL,NULL,[decStockQtyRemain],[decBuyoutCost],NULL, 1, dt.[uidTransactionFieldID] FROM [dbo].[tblOrderDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber WHERE dt.[strOrdDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
 
                         'New parameters must be added for each query to allow the revision button strings to find the data
                         sqQuoteHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqQuoteHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         ' Quotes are read from the same tblOrderDoc and tblOrderDocDT tables as
                         ' sales orders, filtered only by strOrdDocID. In the revision tables, the
                         ' literal intModule 3 on the header is the only thing that separates a
                         ' quote from a sales order. The column mapping is otherwise identical to
                         ' the sales-order branch, including the NULL cost columns on the lines.
                         sqQuoteDT.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqQuoteDT.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
 
                         'Executes the queries to display the new revisioned quote header and detail
                         sqQuoteHead.ExecuteNonQuery()
@@ -234,7 +240,7 @@ Partial Public Class frmSales
                                         "[decSubTotal],[decVAT],[decTotal],NULL,NULL,NULL,[strNotes],[bitPrinted],[bitEmailed],NULL,NULL,[strSalesName],[strAddInfo],NULL,[strCurrency],[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange]," & _
                                         "[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8],[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted]," & _
                                         "[strTotFormatted],[dteField13],[dteField14],[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID],[strStatusTypeCode],[strCNReasonCode],[bitBookmark],NULL,NULL,NULL,NULL,[strDelMethodCode]," & _
-                                        "[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted],1,[dteSystemDate],[strUserName],[bitIsRepair],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,[bitCleared],NULL,NULL,NULL,8" & _
+                                        "[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted],@SQRevNumber,[dteSystemDate],[strUserName],[bitIsRepair],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,[bitCleared],NULL,NULL,NULL,8" & _
                                         " FROM [dbo].[tblOrderDoc] WHERE [strOrdDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
@@ -252,17 +258,19 @@ Partial Public Class frmSales
                                         "[strInvField5],[strInvField6],[strLineField1],[strLineField2],[strLineField3],[strLineField4],[strLineField5],[strLineField6],[strLineField7],[strLineField8],[strLineField9],[strLineField10],[strLineField11]," &
                                         "[strLineField12],[decLineDiscPerc],[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],NULL,NULL,dt.[strSalesName],NULL,NULL,NULL,[strPartExtendedDesc],[decItemWeight]," &
                                         "[decVolumetricWeight],[bitContainerItem],NULL,NULL,NULL,NULL,NULL,NULL,[decStockQtyRemain],[decBuyoutCost],NULL,1,[uidTransactionFieldID]" &
-                                        "FROM [dbo].[tblOrderDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdDocID] = rev.[strInvDocID] WHERE dt.[strOrdDocID] = @SQstrDocNumber ",
+                                        "FROM [dbo].[tblOrderDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber WHERE dt.[strOrdDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
                         'New parameters must be added for each query to allow the revision button strings to find the data
                         sqCreditHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqCreditHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         ' Credit requests also come from tblOrderDoc and tblOrderDocDT, with the
                         ' same column mapping as sales orders and quotes. The header is tagged
                         ' intModule 8. In this detail query, uidTransactionFieldID is written
                         ' without the dt. prefix, unlike the other branches. A column of that name
                         ' added to tblInvoiceDocREV would make the reference ambiguous.
                         sqCreditDt.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqCreditDt.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
 
                         'Executes the queries to display the new revisioned credit request header and detail
                         sqCreditHead.ExecuteNonQuery()
@@ -284,7 +292,7 @@ Partial Public Class frmSales
                                         "[strReference],[decSubTotal],[decVAT],[decTotal],[bitFromSO],[strOrdDocID],[bitHistoryTrans],[strNotes],[bitPrinted],[bitEmailed],[intPaidBy],[intAccount],[strSalesName],[strAddInfo],[bitReserved],[strCurrency]," & _
                                         "[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange],[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8],[strField9],[strField10],[strField11]," & _
                                         "[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],[dteField13],[dteField14],[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID],[strStatusTypeCode],[strCNReasonCode]," & _
-                                        "[bitBookmark],[dteSystemDateTime],[strPaidBy],[intSentDoc],[strVAT],[strDelMethodCode],[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted], 1,[dteSystemDate], " & _
+                                        "[bitBookmark],[dteSystemDateTime],[strPaidBy],[intSentDoc],[strVAT],[strDelMethodCode],[decTotalWeight],[decTotalVolWeight],[decDeliveryCost],[decDeliveryCostF],[strDeliveryCostFormatted], @SQRevNumber,[dteSystemDate], " & _
                                         "[strUserName],NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL, 7 FROM [dbo].[tblInvoiceDoc] WHERE [strInvDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
@@ -302,11 +310,12 @@ Partial Public Class frmSales
                                         "[strInvField4],[strInvField5],[strInvField6],[strLineField1],[strLineField2],[strLineField3],[strLineField4],[strLineField5],[strLineField6],[strLineField7],[strLineField8],[strLineField9],[strLineField10]," & _
                                         "[strLineField11],[strLineField12],[decLineDiscPerc],[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],[decStandardCost],[decLastPPUnit],dt.[strSalesName],[decCOGS],[decSOQty]," & _
                                         "[decSOQtyRemain],[strPartExtendedDesc],[decItemWeight],[decVolumetricWeight],[bitContainerItem], NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL, 1, dt.[uidTransactionFieldID] " _
-                                        & "FROM [dbo].[tblInvoiceDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvDocID] = rev.[strInvDocID] WHERE dt.[strInvDocID] = @SQstrDocNumber ",
+                                        & "FROM [dbo].[tblInvoiceDocDT] dt INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber WHERE dt.[strInvDocID] = @SQstrDocNumber ",
                                         cn, sqTran)
 
                         'New parameters must be added for each query to allow the revision button strings to find the data
                         sqCNHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqCNHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         ' Credit notes are read from tblInvoiceDoc and tblInvoiceDocDT, like
                         ' invoices, and the header is tagged intModule 7. Invoice fields such as
                         ' lngInvTrackID, lngJourID, intPaidBy, intAccount and bitReserved are
@@ -315,6 +324,7 @@ Partial Public Class frmSales
                         ' decSOQtyRemain. The nine buy and remaining-quantity columns are NULL and
                         ' intStatus is 1.
                         sqCNDT.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqCNDT.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
 
                         'Executes the queries to display the new revisioned Credit Note header and detail
                         sqCNHead.ExecuteNonQuery()
@@ -346,12 +356,11 @@ Partial Public Class frmSales
 
             End If
 
-        Catch
-            ' This bare Catch receives every failure outside the inner Try. That includes opening
+        Catch ex As Exception
+            ' This Catch receives every failure outside the inner Try. That includes opening
             ' the connection, running the count query, and a revision number that cannot be
-            ' converted. Each of these is reported with the same "No further documents found."
-            ' message, whatever the real cause.
-            MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ' converted. Each of these is reported through the error dialog with its real cause.
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
 
         Finally
             ' This runs after the early Exit Sub, after the inner Finally, and after the outer
