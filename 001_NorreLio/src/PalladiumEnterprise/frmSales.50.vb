@@ -261,14 +261,16 @@ Partial Public Class frmSales
 
             listInvBinExt.Clear()
             listInvBinExtRowId.Clear()
+            Dim bitOpenedHere As Boolean = False
             Try
                 If cn.State <> ConnectionState.Open Then
                     cn.Open()
+                    bitOpenedHere = True
                 End If
 
 
                 ' The user filter is applied only when tblUsers has at least one row. If this
-                ' count fails, the error is swallowed and the search runs without a user filter.
+                ' count fails, the error is passed on and no search runs.
                 Dim cmd As New SqlClient.SqlCommand("select count(1) from tblUsers", cn)
 
                 If CInt(cmd.ExecuteScalar()) > 0 Then
@@ -276,7 +278,11 @@ Partial Public Class frmSales
                 End If
 
             Catch ex As Exception
+                Throw
             Finally
+                If bitOpenedHere Then
+                    cn.Close()
+                End If
             End Try
 
 
