@@ -109,7 +109,7 @@ Partial Public Class frmSales
                         Dim tmpBin As String() = l.lngBinId.Split(",")
                         Dim tmpBinCode As String() = l.strBinLocation.Split(",")
 
-                        Dim lstInvBinExt As List(Of InvBinExt) = listInvBinExtRowIdBOM.Where(Function(x) x.intMainRowId = l.intMainLineNo).ToList
+                        Dim lstInvBinExt As List(Of InvBinExt) = listInvBinExtRowIdBOM.Where(Function(x) x.intMainRowId = l.intMainLineNo AndAlso x.strPartNumber = l.strItemPartNumber).ToList
                         For i As Integer = 0 To lstInvBinExt.Count - 1
                             Dim ctd As InvBOM = New InvBOM
                             ' The issued quantity per bin replaces the component quantity, and the
@@ -133,7 +133,7 @@ Partial Public Class frmSales
                             ctd.decGLCalc = l.decGLCalc
                             ctd.decSelling = l.decSelling
                             ctd.IsAutoBuildSameLoc = l.IsAutoBuildSameLoc
-                            ctd.decAmount = ctd.decAmount
+                            ctd.decAmount = Math.Round(ctd.decQty.Value * ctd.decSelling.Value, intDecPlaces)
                             lstB.Add(ctd)
                         Next
                     Else
