@@ -65,7 +65,7 @@ Partial Public Class frmSales
                     lstBOM.Add(bomItem)
 
                     Dim invBinExtBOM As New DAL.InvBinExt
-                    invBinExtBOM.decIssueQty = bomItem.decQty * CDec(flxSales(row, 4))
+                    invBinExtBOM.decIssueQty = bomItem.decQty
                     invBinExtBOM.intMainRowId = flxSales(row, 82)
                     invBinExtBOM.intRowId = lineNo     '' Please note it is line of BOM, NOT sales line
                     invBinExtBOM.lngBinId = bomItem.lngBinId
@@ -287,7 +287,7 @@ Partial Public Class frmSales
         If IsForeignExchange Then
             kenyaAdditional.Total = nudTotal.Value * nudExchange.Value
             kenyaAdditional.DiscountAmount = nudDiscount.Value * nudExchange.Value
-            kenyaAdditional.DiscountPer = nudDiscountPerc.Value * nudExchange.Value
+            kenyaAdditional.DiscountPer = nudDiscountPerc.Value
             kenyaAdditional.SubTotal = nudSubTotal.Value * nudExchange.Value
             kenyaAdditional.TaxAmount = nudVAT.Value * nudExchange.Value
         Else
