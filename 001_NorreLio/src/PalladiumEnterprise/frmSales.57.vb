@@ -143,8 +143,8 @@ Partial Public Class frmSales
 
                 ' Finds the lowest priority level that still has a pending approver
                 ' (intApprovalStatus = 0) in each group. Only the first row is read. If nothing is
-                ' pending, Rows(0) throws and the Catch below ends the method without approving
-                ' anything or showing a message.
+                ' pending, Rows(0) throws and the Catch below shows the error and ends the method
+                ' without approving anything.
                 sqlcommandForCurrentUser.CommandText = "SELECT MIN(tblApprovalsDocLimit.priorityLevel) AS 'CurrentUserPriority' ,tblCNApprovalsUserTracking.intGroupId AS 'GroupId' FROM tblCNApprovalsUserTracking INNER JOIN tblApprovalsDocLimit ON tblCNApprovalsUserTracking.intGroupId = tblApprovalsDocLimit.intApproverGroupId AND tblApprovalsDocLimit.strUserName = tblCNApprovalsUserTracking.strUserName WHERE strOrdDocID = @SqlDocNumber AND intApprovalStatus = 0 GROUP BY tblCNApprovalsUserTracking.intGroupId "
                 sqlcommandForCurrentUser.Connection = cn
                 sqlcommandForCurrentUser.Parameters.AddWithValue("@SqlDocNumber", strCurrentDocNumber)
@@ -225,6 +225,7 @@ Partial Public Class frmSales
                 sqlcommandForCurrentUser.Dispose()
 
                 sqlCommandForLastApprover.Dispose()
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 ' The connection is closed on every path out of this block, whether or not it was
                 ' open on entry.
@@ -358,6 +359,7 @@ Partial Public Class frmSales
             End If
 
         End Using
+        If cn.State <> ConnectionState.Closed Then cn.Close()
 
         ' The grid's status is passed as-is, and SendNotificatioToPOApprover acts only on Pending.
         ' The PDF attachment is requested.
