@@ -66,11 +66,9 @@ Partial Public Class frmSales
                     strCellNo = ""
                 End Try
                 If strCellNo.Length > 0 Then
-                    If String.IsNullOrWhiteSpace(strSMSMessage) Then
-                        ' Continue For also skips the e-mail branch below, so with no SMS template
-                        ' an SMS+EMAIL row gets no e-mail either.
-                        Continue For
-                    End If
+                    ' With no SMS template the SMS is skipped, and the e-mail branch below still
+                    ' runs for an SMS+EMAIL row.
+                    If Not String.IsNullOrWhiteSpace(strSMSMessage) Then
                     Dim strMessage As String = strSMSMessage
                     strMessage = Replace(strMessage, "*NN*", dt.Rows(i).Item("strDocNumber"))
                     strMessage = Replace(strMessage, "*DD*", FormatDateTime(Convert.ToDateTime(dt.Rows(i).Item("dteCreatedDateTime")), DateFormat.ShortDate))
@@ -94,6 +92,7 @@ Partial Public Class frmSales
                     End If
 
                     SendSMSNotificationForPOApproval(strCellNo, strMessage)
+                    End If
                 End If
             End If
 
@@ -130,12 +129,12 @@ Partial Public Class frmSales
                             strMessage = strMessage & " and Reason is: " & strDeclineReasonDesc & "."
                         End If
 
-                        GeneratePDFForCR()
+                        Dim path As String = GeneratePDFForCR()
 
                         objEmail.SendMail(strEmail,
                                           "Credit Request Approval",
                                           strMessage,
-                                          "",
+                                          path,
                                           Nothing,
                                           True,
                                           False)
@@ -279,6 +278,7 @@ Partial Public Class frmSales
     ''' error.
     ''' </summary>
     Private Function GeneratePDFForCR() As String
+        Dim RepDoc As ReportDocument = Nothing
         Try
             Dim objEmail As New clEmail
             Dim objForms As New clFormsSets
@@ -288,7 +288,7 @@ Partial Public Class frmSales
 
             If cn.State <> ConnectionState.Open Then cn.Open()
 
-            Dim RepDoc As New ReportDocument
+            RepDoc = New ReportDocument
             ' OpenReportByTempCopy loads a temporary copy, so the report file on disk is not held
             ' open.
             RepDoc.Load(path, OpenReportMethod.OpenReportByTempCopy)
@@ -388,6 +388,11 @@ Partial Public Class frmSales
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
             Return ""
+        Finally
+            If RepDoc IsNot Nothing Then
+                RepDoc.Close()
+                RepDoc.Dispose()
+            End If
         End Try
     End Function
 End Class
