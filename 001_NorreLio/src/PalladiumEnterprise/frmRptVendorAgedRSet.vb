@@ -151,7 +151,7 @@ Public Class frmRptVendorAgedRSet
         If optSearch.Checked Then
 
           If Len(txtSearch.Text) > 2 Then
-            cmd.CommandText = "SELECT strVendCategory, strDesc FROM tblVendorCat WHERE strVendCategory LIKE @SQSearchBy OR strDesc LIKE @SQSearchBy"
+            cmd.CommandText = "SELECT strVendCategory, strDesc FROM tblVendorCat WHERE (strVendCategory LIKE @SQSearchBy OR strDesc LIKE @SQSearchBy)"
             cmd.Parameters.AddWithValue("@SQSearchBy", "%" & txtSearch.Text & "%")
           Else
             Exit Sub
