@@ -65,6 +65,7 @@ Partial Public Class frmSales
                 Next
             End If
 
+            Try
             ' Cleanup runs when recording is still possible, unless an adjustment is in progress.
             If btnRecord.Enabled = True And (blnAdjustingInv = False And blnAdjusting = False) Then
                 Dim PLDAL As New DAL(mSysVariables.PL_CurrentConnectionString)
@@ -79,8 +80,8 @@ Partial Public Class frmSales
                     Dim lstDocuments As List(Of Global.Palladium.DAL.Document) = PLDAL.Documents_Search(sd)
 
                     For Each doc As Global.Palladium.DAL.Document In lstDocuments
-                        ' If a search or delete throws, the outer Catch ends the remaining cleanup
-                        ' and the form still closes.
+                        ' If a search or delete throws, the outer Catch ends the remaining document
+                        ' cleanup and the form still closes.
                         PLDAL.Documents_Delete(doc.lngDocumentID.Value)
                     Next
                 End If
@@ -96,6 +97,7 @@ Partial Public Class frmSales
                     Next
                 End If
             End If
+            Finally
             ' A failure while closing the cash machine connection is ignored so that it cannot
             ' cancel the close.
             Try
@@ -104,6 +106,7 @@ Partial Public Class frmSales
                 End If
             Catch ce As Exception
                 'do nothing.
+            End Try
             End Try
 
 
