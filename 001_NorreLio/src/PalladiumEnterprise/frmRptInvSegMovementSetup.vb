@@ -114,7 +114,7 @@ Public Class frmRptInvSegMovementSetup
 
       Using dr As SqlClient.SqlDataReader = sqlCmd.ExecuteReader
         While dr.Read
-          lvwNames.Items.Add(CStr(dr(0))).SubItems.Add(CStr(dr(1)))
+          lvwNames.Items.Add(CStr(dr(0))).SubItems.Add(dr(1).ToString())
         End While
         dr.Close()
       End Using
@@ -135,10 +135,10 @@ Public Class frmRptInvSegMovementSetup
             If drInvNumConv.HasRows Then
               drInvNumConv.Read()
               ' An empty segment name keeps the designer caption.
-              If Len(CStr(drInvNumConv(0))) > 0 Then gbSegment1.Text = drInvNumConv(0)
-              If Len(CStr(drInvNumConv(1))) > 0 Then gbSegment2.Text = drInvNumConv(1)
-              If Len(CStr(drInvNumConv(2))) > 0 Then gbSegment3.Text = drInvNumConv(2)
-              If Len(CStr(drInvNumConv(3))) > 0 Then gbSegment4.Text = drInvNumConv(3)
+              If Len(drInvNumConv(0).ToString()) > 0 Then gbSegment1.Text = drInvNumConv(0)
+              If Len(drInvNumConv(1).ToString()) > 0 Then gbSegment2.Text = drInvNumConv(1)
+              If Len(drInvNumConv(2).ToString()) > 0 Then gbSegment3.Text = drInvNumConv(2)
+              If Len(drInvNumConv(3).ToString()) > 0 Then gbSegment4.Text = drInvNumConv(3)
             End If
             drInvNumConv.Close()
           End Using
@@ -663,7 +663,7 @@ Public Class frmRptInvSegMovementSetup
       Me.cmdAllSegment2.Enabled = False
       Me.cmdAllSegment3.Enabled = False
       Me.cmdAllSegment4.Enabled = False
-      Me.chkInactive.Enabled = False
+      Me.chkInactive.Enabled = Not optAll.Checked
       Me.chkInactiveSeg1.Enabled = False
       Me.chkInactiveSeg2.Enabled = False
       Me.chkInactiveSeg3.Enabled = False
@@ -681,7 +681,7 @@ Public Class frmRptInvSegMovementSetup
       Me.cmdAllSegment2.Enabled = True
       Me.cmdAllSegment3.Enabled = True
       Me.cmdAllSegment4.Enabled = True
-      Me.chkInactive.Enabled = True
+      Me.chkInactive.Enabled = Not optAll.Checked
       Me.chkInactiveSeg1.Enabled = True
       Me.chkInactiveSeg2.Enabled = True
       Me.chkInactiveSeg3.Enabled = True
