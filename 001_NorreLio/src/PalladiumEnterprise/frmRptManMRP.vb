@@ -133,6 +133,7 @@ Public Class frmRptManMRP
         ' The old report is closed before RefreshForm replaces cReport.
         Try
             'Close the report to refresh
+            CrystalReportViewer1.ReportSource = Nothing
             If Not cReport Is Nothing Then
                 cReport.Close()
             End If
