@@ -49,6 +49,7 @@ Public Class frmRptManWCTransfer
             Try
                 ' The previous report is closed before the options are replaced and a new report
                 ' is built.
+                CrystalReportViewer1.ReportSource = Nothing
                 If Not cReport Is Nothing Then cReport.Close()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
