@@ -97,6 +97,7 @@ Public Class frmRptAssetClass
             'Clear last report
             Try
                 ' The previous Crystal report is closed before RefreshForm replaces cReport.
+                CrystalReportViewer1.ReportSource = Nothing
                 If cReport IsNot Nothing Then
                     cReport.Close()
                 End If
