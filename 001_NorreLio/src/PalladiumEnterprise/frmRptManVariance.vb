@@ -38,6 +38,7 @@ Public Class frmRptManVariance
     Private Sub frm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             If Not aReport Is Nothing Then aReport = Nothing
+            If OptionsForm IsNot Nothing Then OptionsForm.Dispose()
             Viewer1.Dispose()
             GC.WaitForPendingFinalizers()
             GC.Collect()
@@ -58,6 +59,7 @@ Public Class frmRptManVariance
             Options = OptionsForm
         End If
         If Options.ShowDialog(Me) <> DialogResult.OK Then
+            If Options IsNot OptionsForm Then Options.Dispose()
             ' Cancelling only closes the window when no options were ever accepted or nothing is
             ' shown. Otherwise the current report stays up.
             If OptionsForm Is Nothing Or Viewer1.Document.Pages.Count = 0 Then
