@@ -23,6 +23,7 @@ Public Class frmRptManJobStatus
             If Not aReport Is Nothing Then
                 aReport = Nothing
             End If
+            If OptionsForm IsNot Nothing Then OptionsForm.Dispose()
 
             ' The viewer is disposed here and any error during shutdown is ignored so closing
             ' always completes.
@@ -56,6 +57,7 @@ Public Class frmRptManJobStatus
         End If
 
         If optForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+            If optForm IsNot OptionsForm Then optForm.Dispose()
 
             ' A cancel keeps the report already shown; the form closes only when no options were
             ' ever accepted or the viewer holds no pages.
