@@ -457,7 +457,7 @@ Public Class frmRptPersonsPerf
                             ' The dataset's column order differs from the query's. Column 1 takes
                             ' the date from reader(2), and column 3 joins customer name and
                             ' description with a space.
-                            NewRow.Item(3) = CStr(reader(4)) & " " & CStr(reader(1))
+                            NewRow.Item(3) = CStr(reader(4)) & " " & If(reader.IsDBNull(1), "", CStr(reader(1)))
                             NewRow.Item(4) = CDec(reader(5))
                             NewRow.Item(5) = CDec(reader(6))
                             NewRow.Item(6) = CDec(reader(7))
@@ -562,7 +562,7 @@ Public Class frmRptPersonsPerf
                             NewRow.Item(1) = CStr(reader(1))
                             NewRow.Item(2) = CDate(reader(3))
                             NewRow.Item(3) = CStr(reader(4))
-                            NewRow.Item(4) = CStr(reader(5)) & " " & CStr(reader(2))
+                            NewRow.Item(4) = CStr(reader(5)) & " " & If(reader.IsDBNull(2), "", CStr(reader(2)))
                             NewRow.Item(5) = CDec(reader(6))
                             NewRow.Item(6) = CDec(reader(7))
                             NewRow.Item(7) = CDec(reader(8))
@@ -922,7 +922,7 @@ Public Class frmRptPersonsPerf
                         NewRow.Item(0) = CStr(reader(0))
                         NewRow.Item(1) = CDate(reader(2))
                         NewRow.Item(2) = CStr(reader(3))
-                        NewRow.Item(3) = CStr(reader(4)) & " " & CStr(reader(1))
+                        NewRow.Item(3) = CStr(reader(4)) & " " & If(reader.IsDBNull(1), "", CStr(reader(1)))
                         NewRow.Item(4) = CDec(reader(5))
                         NewRow.Item(5) = CDec(reader(6))
                         NewRow.Item(6) = CDec(reader(7))
@@ -1006,7 +1006,7 @@ Public Class frmRptPersonsPerf
                         NewRow.Item(1) = CStr(reader(1))
                         NewRow.Item(2) = CDate(reader(3))
                         NewRow.Item(3) = CStr(reader(4))
-                        NewRow.Item(4) = CStr(reader(5)) & " " & CStr(reader(2))
+                        NewRow.Item(4) = CStr(reader(5)) & " " & If(reader.IsDBNull(2), "", CStr(reader(2)))
                         NewRow.Item(5) = CDec(reader(6))
                         NewRow.Item(6) = CDec(reader(7))
                         NewRow.Item(7) = CDec(reader(8))
