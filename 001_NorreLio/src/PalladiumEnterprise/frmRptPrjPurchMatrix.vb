@@ -275,7 +275,7 @@ Public Class frmRptPrjPurchMatrix
                         ' case-insensitive, so "ab" and "AB" share a row. Rows from different
                         ' sources with the same code add into that one row, and the first row's
                         ' description is kept.
-                        If StrComp(PrevParentCode, rd(1), vbTextCompare) <> 0 Then
+                        If dr Is Nothing OrElse StrComp(PrevParentCode, rd(1), vbTextCompare) <> 0 Then
                             PrevParentCode = rd(1)
                             dr = ds.tblMatrix.Rows.Add
                             dr(0) = lvItem.Text
