@@ -148,7 +148,7 @@ Public Class frmRptPrjSalesMatrix
                         ' only by description are summed into one matrix row, which keeps the
                         ' first description. tmpPartNum is reset per project, so each project gets
                         ' its own rows.
-                        If StrComp(tmpPartNum, CStr(idr.Item(1)), vbTextCompare) <> 0 Then
+                        If drCurMatrix Is Nothing OrElse StrComp(tmpPartNum, CStr(idr.Item(1)), vbTextCompare) <> 0 Then
                             tmpPartNum = CType(idr.Item(1), String)
                             drNewRow = dsProjSalesMatrix.tblMatrix.Rows.Add
                             'write new row.
