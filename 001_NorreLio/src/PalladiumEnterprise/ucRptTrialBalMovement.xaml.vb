@@ -314,7 +314,7 @@ Partial Public Class ucRptTrialBalMovement
             dteMaxJourDate = mSysVariables.dteCurrentYearBegan
             dteMaxJourDateLY = mSysVariables.dteLYEnded
             dteMinJourDateHist = DateAdd(DateInterval.Year, -1, mSysVariables.dteLYStarted)
-            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, mSysVariables.dteLYEnded)
+            dteMaxJourDateHist = DateAdd(DateInterval.Day, -1, mSysVariables.dteLYStarted)
 
         Finally
             Try
@@ -582,7 +582,7 @@ Partial Public Class ucRptTrialBalMovement
                     uidYearID = dtData.Rows(i).Item(0)
                     dtpFrom.MinValue = CDate(dtData.Rows(i).Item(1))
                     dtpFrom.MaxValue = CDate(dtData.Rows(i).Item(2))
-                    dtpFrom.EditValue = CDate(dtData.Rows(i).Item(2))
+                    dtpFrom.EditValue = CDate(dtData.Rows(i).Item(1))
 
                     dtpTo.MinValue = CDate(dtData.Rows(i).Item(1))
                     dtpTo.MaxValue = CDate(dtData.Rows(i).Item(2))
