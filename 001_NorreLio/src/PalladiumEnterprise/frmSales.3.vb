@@ -437,6 +437,8 @@ Partial Public Class frmSales
                         LoadDocument(strDocNumber)
 
                 End Select
+                'Load revision history
+                GetRevisionDetails()
 
                 ' A failure to refresh the attachment buttons is logged only, so the loaded
                 ' document stays on screen.
