@@ -48,8 +48,8 @@ Partial Friend Class frmPurchases
                         ' other, or values shift into the wrong columns. lngEntID is MAX(lngEntID)
                         ' plus row_number. For example, with a current maximum of 41 and one
                         ' matching header, the new row gets 42. On an empty table ISNULL gives 0,
-                        ' so the first row gets 1. In every branch the new header gets
-                        ' intRevisionNumber 1, decDeliveryCost and decDeliveryCostF 0,
+                        ' so the first row gets 1. In every branch the new header gets the picked
+                        ' revision number, decDeliveryCost and decDeliveryCostF 0,
                         ' dteRevisionDate from the source dteSystemDate, and strUserCreated from
                         ' the source strUserName.
                         Dim sqlCmdHead As New SqlCommand("INSERT INTO [dbo].[tblInvoiceDocREV] " &
@@ -68,7 +68,7 @@ Partial Friend Class frmPurchases
                                                               "[dteSystemDate],[dteJournalDate],[dteRequired],[strUserName],NULL,NULL,[strShipTo],[strReference],[decSubTotal],[decVAT],[decTotal],NULL,NULL,[bitHistoryTrans],[strNotes],[bitPrinted],[bitEmailed]," &
                                                               "[intPaidBy],[intAccount],NULL,NULL,NULL,[strCurrency],[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange],[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5]," &
                                                               "[strField6],[strField7],[strField8],[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],NULL,NULL,[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID]," &
-                                                              "[strStatusTypeCode],NULL,[bitBookmark],[dteSystemDate],[strPaidBy],NULL,NULL,NULL,NULL,NULL,0,0,NULL,1,[dteSystemDate],[strUserName],NULL,[strVendName],NULL,[bitFQConvert],[bitSOCopy],[bitSOCopyMulti]," &
+                                                              "[strStatusTypeCode],NULL,[bitBookmark],[dteSystemDate],[strPaidBy],NULL,NULL,NULL,NULL,NULL,0,0,NULL,@SQRevNumber,[dteSystemDate],[strUserName],NULL,[strVendName],NULL,[bitFQConvert],[bitSOCopy],[bitSOCopyMulti]," &
                                                               "[strVendInvNo],[bitFromPO],[decNetItemWeight],[decNetVolumetricWeight],[strSourceMOP],NULL,NULL,NULL,[strOrdPDocID],4 " &
                                                               "FROM [dbo].[tblInvoiceDocP] WHERE [strInvPDocID] = @SQstrDocNumber ",
                                                               cn, sqlTrans)
@@ -93,13 +93,15 @@ Partial Friend Class frmPurchases
                                                                "NULL,NULL,NULL,NULL,[strPartExtendedDesc],[decItemWeight],[decVolumetricWeight],NULL,[decBuyQty],NULL,[strBuyUnit],[decEaIncTax],[decTotIncTax]," &
                                                                "[strOrdSODocID],NULL,NULL,NULL,1,dt.[uidTransactionFieldID] " &
                                                                "FROM [dbo].[tblInvoiceDocPDT] dt " &
-                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvPDocID] = rev.[strInvDocID] " &
+                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvPDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber " &
                                                                "WHERE dt.[strInvPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
                         ' AddWithValue sends the box text as is, so any spaces in it are part of
                         ' the document number being matched.
                         sqlCmdHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
                         sqlCmdDetail.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqlCmdHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
+                        sqlCmdDetail.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         ' The header must go first. The line insert gets each line's lngEntID by
                         ' joining to tblInvoiceDocREV. If the order were swapped, a document with
                         ' no earlier revision would find no header and get no lines.
@@ -132,7 +134,7 @@ Partial Friend Class frmPurchases
                                                              "NULL,[strNotes],[bitPrinted],[bitEmailed],NULL,NULL,NULL,[strAddInfo],NULL,[strCurrency],[bitIsForeign]," &
                                                              "[decSubTotalF],[decVATF],[decTotalF],[decExchange],[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8]," &
                                                              "[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],NULL,NULL,[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID]," &
-                                                             "[strStatusTypeCode],NULL,[bitBookmark],NULL,NULL,NULL,NULL,NULL,NULL,NULL,0,0,NULL,1,[dteSystemDate],[strUserName],NULL,[strVendName],[strBoughtFrom],[bitFQConvert],[bitSOCopy],[bitSOCopyMulti]," &
+                                                             "[strStatusTypeCode],NULL,[bitBookmark],NULL,NULL,NULL,NULL,NULL,NULL,NULL,0,0,NULL,@SQRevNumber,[dteSystemDate],[strUserName],NULL,[strVendName],[strBoughtFrom],[bitFQConvert],[bitSOCopy],[bitSOCopyMulti]," &
                                                              "NULL,NULL,[decNetItemWeight],[decNetVolumetricWeight],NULL,[bitCleared],[strOrdRFQDocID],[bitRFQConvert],NULL,5 " &
                                                              "FROM [dbo].[tblOrderDocP] WHERE [strOrdPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
@@ -155,11 +157,13 @@ Partial Friend Class frmPurchases
                                                                "[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],NULL,NULL,NULL,NULL,NULL,NULL," &
                                                                "[strPartExtendedDesc],[decItemWeight],[decVolumetricWeight],NULL,[decBuyQty],[decBuyQtyRemain],[strBuyUnit],[decEaIncTax],[decTotIncTax],[strOrdSODocID],[decStockQtyRemain],NULL,NULL,1,dt.[uidTransactionFieldID] " &
                                                                "FROM [dbo].[tblOrderDocPDT] dt " &
-                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdPDocID] = rev.[strInvDocID] " &
+                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdPDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber " &
                                                                "WHERE dt.[strOrdPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
                         sqlCmdHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
                         sqlCmdDetail.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqlCmdHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
+                        sqlCmdDetail.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         sqlCmdHead.ExecuteNonQuery()
                         sqlCmdDetail.ExecuteNonQuery()
 
@@ -183,7 +187,7 @@ Partial Friend Class frmPurchases
                                                              "SELECT	(SELECT ISNULL(MAX([lngEntID]),0) FROM [dbo].[tblInvoiceDocREV]) + (row_number() OVER (ORDER BY (SELECT NULL))),[strInvPDocID],[lngInvTrackID],[lngJourID],[dteSystemDate],[dteJournalDate],[dteRequired],[strUserName],NULL,NULL,[strShipTo]," &
                                                              "[strReference],[decSubTotal],[decVAT],[decTotal],NULL,NULL,[bitHistoryTrans],[strNotes],[bitPrinted],[bitEmailed],[intPaidBy],[intAccount]," &
                                                              "NULL,NULL,NULL,[strCurrency],[bitIsForeign],[decSubTotalF],[decVATF],[decTotalF],[decExchange],[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8],[strField9],[strField10]," &
-                                                             "[strField11],[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],NULL,NULL,[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID],[strStatusTypeCode],NULL,[bitBookmark],[dteSystemDate],[strPaidBy],NULL,NULL,NULL,NULL,NULL,0,0,NULL,1," &
+                                                             "[strField11],[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],NULL,NULL,[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID],[strStatusTypeCode],NULL,[bitBookmark],[dteSystemDate],[strPaidBy],NULL,NULL,NULL,NULL,NULL,0,0,NULL,@SQRevNumber," &
                                                              "[dteSystemDate],[strUserName],NULL,[strVendName],NULL,[bitFQConvert],[bitSOCopy],[bitSOCopyMulti],[strVendInvNo],[bitFromPO],[decNetItemWeight],[decNetVolumetricWeight],[strSourceMOP],NULL,NULL,NULL,[strOrdPDocID],9 " &
                                                              "FROM [dbo].[tblInvoiceDocP] WHERE [strInvPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
@@ -205,11 +209,13 @@ Partial Friend Class frmPurchases
                                                                "[decLineDiscAmt],[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],NULL,NULL,NULL,NULL,NULL,NULL,[strPartExtendedDesc]," &
                                                                "[decItemWeight],[decVolumetricWeight],NULL,[decBuyQty],NULL,[strBuyUnit],[decEaIncTax],[decTotIncTax],[strOrdSODocID],NULL,NULL,NULL,1,dt.[uidTransactionFieldID] " &
                                                                "FROM [dbo].[tblInvoiceDocPDT] dt " &
-                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvPDocID] = rev.[strInvDocID] " &
+                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strInvPDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber " &
                                                                "WHERE dt.[strInvPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
                         sqlCmdHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
                         sqlCmdDetail.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqlCmdHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
+                        sqlCmdDetail.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         sqlCmdHead.ExecuteNonQuery()
                         sqlCmdDetail.ExecuteNonQuery()
 
@@ -232,7 +238,7 @@ Partial Friend Class frmPurchases
                                                              "NULL,[strNotes],[bitPrinted],[bitEmailed],NULL,NULL,NULL,[strAddInfo],NULL,[strCurrency],[bitIsForeign]," &
                                                              "[decSubTotalF],[decVATF],[decTotalF],[decExchange],[strTerm],[intDept],[strField1],[strField2],[strField3],[strField4],[strField5],[strField6],[strField7],[strField8]," &
                                                              "[strField9],[strField10],[strField11],[strField12],[strSubFormated],[strVATFormatted],[strTotFormatted],NULL,NULL,[decDiscPerc],[decDiscAmt],[decDiscAmtF],[strDiscFormatted],[strOrdFQDocID]," &
-                                                             "[strStatusTypeCode],NULL,[bitBookmark],NULL,NULL,NULL,NULL,NULL,NULL,NULL,0,0,NULL,1,[dteSystemDate],[strUserName],NULL,[strVendName],[strBoughtFrom],[bitFQConvert],[bitSOCopy],[bitSOCopyMulti]," &
+                                                             "[strStatusTypeCode],NULL,[bitBookmark],NULL,NULL,NULL,NULL,NULL,NULL,NULL,0,0,NULL,@SQRevNumber,[dteSystemDate],[strUserName],NULL,[strVendName],[strBoughtFrom],[bitFQConvert],[bitSOCopy],[bitSOCopyMulti]," &
                                                              "NULL,NULL,[decNetItemWeight],[decNetVolumetricWeight],NULL,[bitCleared],[strOrdRFQDocID],[bitRFQConvert],NULL,6 " &
                                                              "FROM [dbo].[tblOrderDocP] WHERE [strOrdPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
@@ -254,11 +260,13 @@ Partial Friend Class frmPurchases
                                                                ",[decLineDiscAmtF],[bitDiscountTax],[decStockQty],[strStockUnit],NULL,NULL,NULL,NULL,NULL,NULL,[strPartExtendedDesc],[decItemWeight],[decVolumetricWeight],NULL,[decBuyQty],[decBuyQtyRemain]" &
                                                                ",[strBuyUnit],[decEaIncTax],[decTotIncTax],[strOrdSODocID],[decStockQtyRemain],NULL,NULL,1,dt.[uidTransactionFieldID] " &
                                                                "FROM [dbo].[tblOrderDocPDT] dt " &
-                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdPDocID] = rev.[strInvDocID] " &
+                                                               "INNER JOIN [dbo].[tblInvoiceDocREV] rev ON dt.[strOrdPDocID] = rev.[strInvDocID] AND rev.[intRevisionNumber] = @SQRevNumber " &
                                                                "WHERE dt.[strOrdPDocID] = @SQstrDocNumber ", cn, sqlTrans)
 
                         sqlCmdHead.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
                         sqlCmdDetail.Parameters.AddWithValue("@SQstrDocNumber", txtDocNumber.Text)
+                        sqlCmdHead.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
+                        sqlCmdDetail.Parameters.AddWithValue("@SQRevNumber", CStr(cboRevisionNumbers.SelectedItem))
                         sqlCmdHead.ExecuteNonQuery()
                         sqlCmdDetail.ExecuteNonQuery()
                     End If
@@ -285,8 +293,8 @@ Partial Friend Class frmPurchases
         Catch ex As Exception
             ' Only failures before the transaction get here, such as opening cn, the revision
             ' count or a non-numeric revision. Errors during the copy are handled by the inner
-            ' Catch and never reach this message.
-            System.Windows.MessageBox.Show("No further documents found.", Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+            ' Catch. Each is reported through the error dialog with its real cause.
+            ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 ' This also runs after the inner Finally has closed cn. The state check skips a
