@@ -419,10 +419,9 @@ Partial Public Class frmSalesDeliveryAdvice
 								Serials(i - 1).OldLastStatus = 0
 								Serials(i - 1).OldSerialLotType = 0
 								Serials(i - 1).OldLineNumber = 0
-								' OldQuantity was just reset to 1, so each entry adds 1 and the
-								' line quantity becomes the entry count. For example, three
-								' serials set column 4 to 3.
-								deci_TotalQty += Serials(i - 1).OldQuantity
+								' Quantity now holds the restored value, so the line quantity is
+								' the sum of the restored quantities.
+								deci_TotalQty += Serials(i - 1).Quantity
 							Next
                             If deci_TotalQty <> CDec(flxSales(e.Row, 4)) Then
                                 flxSales(e.Row, 4) = deci_TotalQty
