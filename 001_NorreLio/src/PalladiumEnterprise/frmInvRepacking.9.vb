@@ -131,7 +131,7 @@ Partial Public Class frmInvRepacking
                                         SerialNumbersRI(i - 1).OldQuantity = 1
                                         SerialNumbersRI(i - 1).OldExpiryDate = Date.Now
                                         SerialNumbersRI(i - 1).OldLastDoc = ""
-                                        decTotQty += SerialNumbersRI(i - 1).OldQuantity
+                                        decTotQty += SerialNumbersRI(i - 1).Quantity
                                     Next
                                     If Not decTotQty = CDec(flxRepackagedItems(e.Row, 4)) Then
                                         flxRepackagedItems(e.Row, 4) = decTotQty
