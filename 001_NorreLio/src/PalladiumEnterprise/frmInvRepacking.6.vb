@@ -81,7 +81,7 @@ Namespace NorreLio.PalladiumEnterprise
                                         SOIList(A - 1).OldExpiryDate = Date.Now
                                         SOIList(A - 1).OldLastDoc = ""
 
-                                        Qty += SOIList(A - 1).OldQuantity
+                                        Qty += SOIList(A - 1).Quantity
                                     Next A
 
                                     If Qty <> CDec(flxOriginalIItems(e.Row, 4)) Then
