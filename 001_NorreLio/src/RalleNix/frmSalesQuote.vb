@@ -1300,6 +1300,7 @@ Partial Public Class frmSalesQuote
                     Next
 
                     ' The loop ends only on a password match or on cancel.
+                    strUserName = ""
                     Do
 650:
                         If dlgAuth.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
