@@ -150,11 +150,10 @@ Partial Public Class frmSalesQuote
 
                         lblTotalAmt.Text = "Total (" & strCurrencyCode & "):"
                     Else
-                        If PL_MulticurrencyEnabled = False Then
-                            lblExchange.Visible = False
-                            nudExchange.Visible = False
-                            cmdExchange.Visible = False
-                        End If
+                        lblExchange.Visible = False
+                        nudExchange.Visible = False
+                        cmdExchange.Visible = False
+                        lblTotalAmt.Text = "Total:"
                     End If
 
                     ' A null tax code leaves strTaxCode holding its previous value.
