@@ -68,10 +68,11 @@ Partial Friend Class frmPurchases
                     cmdExchange.Visible = True
                     If Not LoadCombosButDontSet Then cmdExchange.Enabled = True
                     lblTotalAmt.Text = "Total (" & strVendCurrencyCode & "):"
-                ElseIf PL_MulticurrencyEnabled = False Then
+                Else
                     lblExchange.Visible = False
                     nudExchange.Visible = False
                     cmdExchange.Visible = False
+                    lblTotalAmt.Text = "Total:"
                 End If
 
                 intDeliveryMethod = reader.Item(3)
