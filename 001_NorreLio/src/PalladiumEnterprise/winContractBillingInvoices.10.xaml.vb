@@ -219,9 +219,8 @@ Partial Public Class winContractBillingInvoices
                 Else
                     strCustCurrencyCode = CStr(dtrCustomer(2))
                 End If
-                ' The currency codes are compared without regard to case. With multicurrency on
-                ' and a home-currency customer neither branch runs, so the exchange controls and
-                ' lblTotal keep their previous state.
+                ' The currency codes are compared without regard to case. A home-currency customer
+                ' hides the exchange controls and resets lblTotal as ClearForm leaves it.
                 If StrComp(strCustCurrencyCode, mSystemVariables.PL_HomeCurrencyCode, CompareMethod.Text) <> 0 And mSystemVariables.PL_MulticurrencyEnabled Then
                     lblExchange.Visibility = System.Windows.Visibility.Visible
                     If Not LoadCombosButDontSet Then
@@ -237,10 +236,11 @@ Partial Public Class winContractBillingInvoices
                     End If
 
                     lblTotal.Content = "Total (" & strCustCurrencyCode & "):"
-                ElseIf mSystemVariables.PL_MulticurrencyEnabled = False Then
+                Else
                     lblExchange.Visibility = System.Windows.Visibility.Hidden
                     nudExchange.Visibility = System.Windows.Visibility.Hidden
                     cmdExchange.Visibility = System.Windows.Visibility.Hidden
+                    lblTotal.Content = "Total:"
                 End If
                 strCustVATID = CStr(dtrCustomer(3))
                 blnUseCreditLimit = CBool(dtrCustomer(4))
