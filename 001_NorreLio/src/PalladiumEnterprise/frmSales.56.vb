@@ -130,7 +130,7 @@ Partial Public Class frmSales
                 If decAbsTotal < 0 Then
                     decAbsTotal = decAbsTotal * -1
                 End If
-                Dim dtFilledData As DataTable = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom < " & decAbsTotal & vbTab & "and  docLimitIncTo > " & decAbsTotal & " and intApproverType = " & ClPOApprovers.ApproverType.CreditRequest)
+                Dim dtFilledData As DataTable = ClPOApprovers.GetDBRecordsasDataset("SELECT * from tblPQApprovalsGroup where bitInactive=0 and docLimitIncFrom < " & decAbsTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbTab & "and  docLimitIncTo > " & decAbsTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & " and intApproverType = " & ClPOApprovers.ApproverType.CreditRequest)
                 cboApprovers.DataSource = dtFilledData
                 cboApprovers.DisplayMember = "strGroupName"
                 cboApprovers.ValueMember = "ID"
