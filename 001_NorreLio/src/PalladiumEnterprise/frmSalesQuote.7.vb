@@ -368,7 +368,12 @@ Partial Public Class frmSalesQuote
 
             cboDelLocations.DataSource = dt
         Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
             cboDelLocations.Items.Clear()
+            While dt.Rows.Count > 1
+                dt.Rows.RemoveAt(1)
+            End While
+            cboDelLocations.DataSource = dt
         Finally
             Try
                 If cn.State Then cn.Close()
