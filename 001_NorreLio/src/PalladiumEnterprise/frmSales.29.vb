@@ -1499,8 +1499,8 @@ Partial Public Class frmSales
 
                                                         objSerial.SerialLotType = CInt(drSerialPrepare(8))
 
-                                                        objSerial.DimensionExists = CBool(drSerialPrepare(11))
-                                                        objSerial.Dimension = CStr(drSerialPrepare(12))
+                                                        objSerial.DimensionExists = CBool(drSerialPrepare(12))
+                                                        objSerial.Dimension = CStr(drSerialPrepare(13))
 
                                                         ' A row with a single bin takes its bin from the
                                                         ' grid. A row marked <Multiple> takes the bin
@@ -1714,8 +1714,8 @@ Partial Public Class frmSales
 
                                                     objSerial.SerialLotType = CInt(drSerialPrepare(8))
 
-                                                    objSerial.DimensionExists = CBool(drSerialPrepare(11))
-                                                    objSerial.Dimension = CStr(drSerialPrepare(12))
+                                                    objSerial.DimensionExists = CBool(drSerialPrepare(12))
+                                                    objSerial.Dimension = CStr(drSerialPrepare(13))
 
                                                     If CStr(flxSales.Item(intTotCtr, 5)) <> "<Multiple>" Then
                                                         objSerial.BinID = CLng(flxSales.Item(intTotCtr, 84))
