@@ -901,8 +901,8 @@ SKIP:
                                                     oSerialNumber.ExpiryDateExists = drSerialNumber(6)
                                                     If CType(drSerialNumber(6), Boolean) Then oSerialNumber.ExpiryDate = CType(drSerialNumber(7), Date)
                                                     oSerialNumber.SerialLotType = drSerialNumber(8)
-                                                    oSerialNumber.DimensionExists = drSerialNumber(11)
-                                                    oSerialNumber.Dimension = CType(drSerialNumber(12), String)
+                                                    oSerialNumber.DimensionExists = drSerialNumber(12)
+                                                    oSerialNumber.Dimension = CType(drSerialNumber(13), String)
 
                                                     ' A row with a single bin gives its bin text (column
                                                     ' 6) and bin ID (column 59) to every serial. A
@@ -1089,8 +1089,8 @@ SKIP:
                                                 oSerialNumber.ExpiryDateExists = drSerialNumber(6)
                                                 If CType(drSerialNumber(6), Boolean) Then oSerialNumber.ExpiryDate = CType(drSerialNumber(7), Date)
                                                 oSerialNumber.SerialLotType = drSerialNumber(8)
-                                                oSerialNumber.DimensionExists = drSerialNumber(11)
-                                                oSerialNumber.Dimension = CType(drSerialNumber(12), String)
+                                                oSerialNumber.DimensionExists = drSerialNumber(12)
+                                                oSerialNumber.Dimension = CType(drSerialNumber(13), String)
 
                                                 If CType(flxSales(i, 6), String) <> "<Multiple>" Then 'CHANGED TO Bins control
                                                     oSerialNumber.BinID = CType(flxSales(i, 59), Long)
