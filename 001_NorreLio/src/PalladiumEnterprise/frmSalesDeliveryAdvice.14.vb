@@ -979,8 +979,8 @@ FoundPartPrevious:
                                                         NewSerialLine.ExpiryDate = CDate(.Item(7))
                                                     End If
                                                     NewSerialLine.SerialLotType = CInt(.Item(8))
-                                                    NewSerialLine.DimensionExists = CBool(.Item(11))
-                                                    NewSerialLine.Dimension = CStr(.Item(12))
+                                                    NewSerialLine.DimensionExists = CBool(.Item(12))
+                                                    NewSerialLine.Dimension = CStr(.Item(13))
 
                                                     ' Only look at multiple for pick serials
                                                     If CStr(flxSales.Item(intLoop, 6)) <> "<Multiple>" Then
@@ -1152,8 +1152,8 @@ FoundPartPrevious:
                                                     NewSerialLine.ExpiryDate = CDate(.Item(7))
                                                 End If
                                                 NewSerialLine.SerialLotType = CInt(.Item(8))
-                                                NewSerialLine.DimensionExists = CBool(.Item(11))
-                                                NewSerialLine.Dimension = CStr(.Item(12))
+                                                NewSerialLine.DimensionExists = CBool(.Item(12))
+                                                NewSerialLine.Dimension = CStr(.Item(13))
 
                                                 ' Only look at multiple for pick serials
                                                 If CStr(flxSales.Item(intLoop, 6)) <> "<Multiple>" Then
