@@ -121,8 +121,9 @@ Namespace NorreLio.PalladiumEnterprise
                     ' Stored image bytes are replaced in the row by a copy converted to the report
                     ' image width and height. Null images are left as they are.
                     If Not IsDBNull(row.Item("imgImage")) Then
-                        Dim img As New Bitmap(New Global.System.IO.MemoryStream(CType(row.Item("imgImage"), Byte())))
-                        row.Item("imgImage") = ImageHelper.ConvertImage(img, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                        Using msImage As New Global.System.IO.MemoryStream(CType(row.Item("imgImage"), Byte())), img As New Bitmap(msImage)
+                            row.Item("imgImage") = ImageHelper.ConvertImage(img, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                        End Using
                     End If
 
                 Next
