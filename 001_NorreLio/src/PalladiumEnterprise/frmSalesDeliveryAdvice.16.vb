@@ -401,9 +401,10 @@ Partial Public Class frmSalesDeliveryAdvice
             ' reading Text leaves plain text without markup. NULL values are left as they are.
             For Each rowOrderDADT In DSPickingSlips.tblOrderDocDADT
                 If Not IsDBNull(rowOrderDADT("strPartExtendedDesc")) Then
-                    Dim TempRichEdit As New DevExpress.XtraRichEdit.RichEditControl
-                    TempRichEdit.HtmlText = rowOrderDADT("strPartExtendedDesc")
-                    rowOrderDADT("strPartExtendedDesc") = TempRichEdit.Text
+                    Using TempRichEdit As New DevExpress.XtraRichEdit.RichEditControl
+                        TempRichEdit.HtmlText = rowOrderDADT("strPartExtendedDesc")
+                        rowOrderDADT("strPartExtendedDesc") = TempRichEdit.Text
+                    End Using
                 End If
             Next
 
@@ -412,9 +413,10 @@ Partial Public Class frmSalesDeliveryAdvice
             ' description.
             For Each rowInventory In DSPickingSlips.tblInv
                 If Not IsDBNull(rowInventory("strExtendedDesc")) Then
-                    Dim TempRichEdit As New DevExpress.XtraRichEdit.RichEditControl
-                    TempRichEdit.HtmlText = rowInventory("strExtendedDesc")
-                    rowInventory("strExtendedDesc") = TempRichEdit.Text
+                    Using TempRichEdit As New DevExpress.XtraRichEdit.RichEditControl
+                        TempRichEdit.HtmlText = rowInventory("strExtendedDesc")
+                        rowInventory("strExtendedDesc") = TempRichEdit.Text
+                    End Using
                 End If
             Next
 
