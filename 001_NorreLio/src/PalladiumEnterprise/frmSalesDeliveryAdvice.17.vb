@@ -28,9 +28,11 @@ Partial Public Class frmSalesDeliveryAdvice
 
             If blnFillIt Then
                 Dim objOptFields As New frmOptDocLines(frmOptDocLines.LoadType.Sales, blnMandatory)
+                Dim rowMap As New System.Collections.Generic.List(Of Integer)
                 '---load data
                 For intRow = 1 To flxSales.Rows.Count - 1
                     If Len(CStr(flxSales(intRow, 1))) > 0 Then
+                        rowMap.Add(intRow)
                         ' Dialog column 1 keeps the line's column 1 text and dialog columns 2 to
                         ' 13 hold line fields 1 to 12. Dialog column n maps to sales column n +
                         ' 24, so dialog column 13 is sales column 37.
@@ -74,71 +76,70 @@ Partial Public Class frmSalesDeliveryAdvice
                 If dlgResult = Windows.Forms.DialogResult.OK Then
                     '---set data back in the grid
                     For intRow = 1 To objOptFields.flxOptional.Rows.Count - 1
-                        ' Dialog row n is written back to sales row n. The dialog holds only lines
-                        ' with text in column 1, added in grid order, so these line up only while
-                        ' no empty sales row comes before a filled one.
+                        ' Dialog row n is written back to the sales row it was built from.
                         If Len(CStr(objOptFields.flxOptional(intRow, 1))) > 0 Then
+                            Dim s As Integer = rowMap(intRow - 1)
                             If objOptFields.flxOptional(intRow, 2) Is Nothing Then
                                 ' Empty dialog cells are stored as "" so that each field column in
                                 ' the grid keeps a string.
-                                flxSales(intRow, 26) = ""
+                                flxSales(s, 26) = ""
                             Else
-                                flxSales(intRow, 26) = CStr(objOptFields.flxOptional(intRow, 2))
+                                flxSales(s, 26) = CStr(objOptFields.flxOptional(intRow, 2))
                             End If
                             If objOptFields.flxOptional(intRow, 3) Is Nothing Then
-                                flxSales(intRow, 27) = ""
+                                flxSales(s, 27) = ""
                             Else
-                                flxSales(intRow, 27) = CStr(objOptFields.flxOptional(intRow, 3))
+                                flxSales(s, 27) = CStr(objOptFields.flxOptional(intRow, 3))
                             End If
                             If objOptFields.flxOptional(intRow, 4) Is Nothing Then
-                                flxSales(intRow, 28) = ""
+                                flxSales(s, 28) = ""
                             Else
-                                flxSales(intRow, 28) = CStr(objOptFields.flxOptional(intRow, 4))
+                                flxSales(s, 28) = CStr(objOptFields.flxOptional(intRow, 4))
                             End If
                             If objOptFields.flxOptional(intRow, 5) Is Nothing Then
-                                flxSales(intRow, 29) = ""
+                                flxSales(s, 29) = ""
                             Else
-                                flxSales(intRow, 29) = CStr(objOptFields.flxOptional(intRow, 5))
+                                flxSales(s, 29) = CStr(objOptFields.flxOptional(intRow, 5))
                             End If
                             If objOptFields.flxOptional(intRow, 6) Is Nothing Then
-                                flxSales(intRow, 30) = ""
+                                flxSales(s, 30) = ""
                             Else
-                                flxSales(intRow, 30) = CStr(objOptFields.flxOptional(intRow, 6))
+                                flxSales(s, 30) = CStr(objOptFields.flxOptional(intRow, 6))
                             End If
                             If objOptFields.flxOptional(intRow, 7) Is Nothing Then
-                                flxSales(intRow, 31) = ""
+                                flxSales(s, 31) = ""
                             Else
-                                flxSales(intRow, 31) = CStr(objOptFields.flxOptional(intRow, 7))
+                                flxSales(s, 31) = CStr(objOptFields.flxOptional(intRow, 7))
                             End If
                             If objOptFields.flxOptional(intRow, 8) Is Nothing Then
-                                flxSales(intRow, 32) = ""
+                                flxSales(s, 32) = ""
                             Else
-                                flxSales(intRow, 32) = CStr(objOptFields.flxOptional(intRow, 8))
+                                flxSales(s, 32) = CStr(objOptFields.flxOptional(intRow, 8))
                             End If
                             If objOptFields.flxOptional(intRow, 9) Is Nothing Then
-                                flxSales(intRow, 33) = ""
+                                flxSales(s, 33) = ""
                             Else
-                                flxSales(intRow, 33) = CStr(objOptFields.flxOptional(intRow, 9))
+                                flxSales(s, 33) = CStr(objOptFields.flxOptional(intRow, 9))
                             End If
                             If objOptFields.flxOptional(intRow, 10) Is Nothing Then
-                                flxSales(intRow, 34) = ""
+                                flxSales(s, 34) = ""
                             Else
-                                flxSales(intRow, 34) = CStr(objOptFields.flxOptional(intRow, 10))
+                                flxSales(s, 34) = CStr(objOptFields.flxOptional(intRow, 10))
                             End If
                             If objOptFields.flxOptional(intRow, 11) Is Nothing Then
-                                flxSales(intRow, 35) = ""
+                                flxSales(s, 35) = ""
                             Else
-                                flxSales(intRow, 35) = CStr(objOptFields.flxOptional(intRow, 11))
+                                flxSales(s, 35) = CStr(objOptFields.flxOptional(intRow, 11))
                             End If
                             If objOptFields.flxOptional(intRow, 12) Is Nothing Then
-                                flxSales(intRow, 36) = ""
+                                flxSales(s, 36) = ""
                             Else
-                                flxSales(intRow, 36) = CStr(objOptFields.flxOptional(intRow, 12))
+                                flxSales(s, 36) = CStr(objOptFields.flxOptional(intRow, 12))
                             End If
                             If objOptFields.flxOptional(intRow, 13) Is Nothing Then
-                                flxSales(intRow, 37) = ""
+                                flxSales(s, 37) = ""
                             Else
-                                flxSales(intRow, 37) = CStr(objOptFields.flxOptional(intRow, 13))
+                                flxSales(s, 37) = CStr(objOptFields.flxOptional(intRow, 13))
                             End If
                         End If
                     Next
@@ -168,9 +169,10 @@ Partial Public Class frmSalesDeliveryAdvice
                                                                     "strLineField12 = @SQstrLineField12 " & _
                                                                     "WHERE strOrdDADocID = @SQstrDocID " & _
                                                                     "AND intLineNo = @SQintLineNo", cn, trans)
-                            ' This visits every sales row, not only the rows with text in column 1
-                            ' that were shown in the dialog.
+                            ' Only the rows with text in column 1, those shown in the dialog, are
+                            ' updated.
                             For intRow As Integer = 1 To flxSales.Rows.Count - 1
+                                If Len(CStr(flxSales(intRow, 1))) = 0 Then Continue For
                                 ' AddWithValue appends to the collection, so the reused command is
                                 ' cleared on each row to avoid duplicate parameter names.
                                 cmdUpdate.Parameters.Clear()
