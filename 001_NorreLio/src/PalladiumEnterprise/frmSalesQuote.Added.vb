@@ -208,6 +208,7 @@ Partial Public Class frmSalesQuote
                 Using trans As SqlTransaction = cn.BeginTransaction
                     Dim cmd As New SqlCommand("UPDATE tblOrderDocQDT SET strLineField1 = @F1, strLineField2 = @F2, strLineField3 = @F3, strLineField4 = @F4, strLineField5 = @F5, strLineField6 = @F6, strLineField7 = @F7, strLineField8 = @F8, strLineField9 = @F9, strLineField10 = @F10, strLineField11 = @F11, strLineField12 = @F12 WHERE strOrdDocID = @SQDocID AND intLineNo = @SQLineNo", cn, trans)
                     For i As Integer = 1 To flxSales.Rows.Count - 1
+                        If Len(CStr(flxSales(i, 1))) = 0 Then Continue For
                         cmd.Parameters.Clear()
                         For f As Integer = 0 To 11
                             cmd.Parameters.AddWithValue("@F" & (f + 1), CStr(flxSales(i, 22 + f)))
