@@ -125,9 +125,9 @@ Partial Public Class frmSalesQuote
                                         ' is then dropped below.
                                         If opt >= 0 Then
                                             Dim containeritm As Decimal
-                                            ' A decQuantity of 0 throws here. The empty Catch
-                                            ' after the loops takes it, and only the rows
-                                            ' collected so far go on to the grouping.
+                                            ' A decQuantity of 0 throws here. The Catch after
+                                            ' the loops then reports the error, and nothing is
+                                            ' shown or added.
                                             containeritm = (opt / CDec(ReadOnlyConditionReader("decQuantity")))
                                             containeritms = containeritms + Math.Truncate(containeritm)
                                             If (containeritm - (Math.Truncate(containeritm))) > 0 Then
@@ -191,7 +191,9 @@ Partial Public Class frmSalesQuote
                         End If
                     Next
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
             Finally
                 Try
                     ' Any state other than Closed (0) converts to True, so the connection is
@@ -394,8 +396,10 @@ Partial Public Class frmSalesQuote
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             btnCheckContainers.Tag = ""
+            frmInvItemContainer.Dispose()
         End Try
 
 
