@@ -195,7 +195,7 @@ Partial Public Class frmSalesImportExport
 
                             exInv = New NorreLio.Palladium.Common.Tax.clTaxExemptions
                             Dim exCmd2 As New SqlClient.SqlCommand("SELECT strTaxName FROM tblInvEx WHERE strPartNumber = @SQPart", cn, Trans)
-                            exCmd2.Parameters.AddWithValue("@SQPart", CStr(row.Item("strPartNumber")))
+                            exCmd2.Parameters.AddWithValue("@SQPart", strPrevPart)
                             Using exR As SqlClient.SqlDataReader = exCmd2.ExecuteReader
                                 While exR.Read
                                     exInv.Add(exR.Item(0))
