@@ -396,6 +396,7 @@ Partial Public Class frmSalesQuote
 
                     End Try
                 End Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
             End If
         End If
 
