@@ -388,6 +388,7 @@ Partial Public Class winContractBillingInvoices
                         End Try
 
                     End Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
                 End If
 
             End If
