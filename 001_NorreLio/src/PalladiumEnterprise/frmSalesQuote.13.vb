@@ -399,11 +399,12 @@ Partial Public Class frmSalesQuote
                 sqlCommand.Parameters.AddWithValue("@SQDefLocName", strDefaultInvLocation)
             End If
 
-            ' Any error while opening or querying is swallowed, and the function returns the empty
+            ' Any error while opening or querying is shown, and the function returns the empty
             ' string it started with.
             strReturnString = CStr(sqlCommand.ExecuteScalar)
 
-        Catch
+        Catch ex As Exception
+            ErrorDialog.Show(ex, Me, False)
         Finally
 
             Try
