@@ -117,7 +117,7 @@ Partial Public Class frmSalesDeliveryAdvice
                             bydA.decGLCalc = byd.decGLCalc
                             bydA.decSelling = byd.decSelling
                             bydA.IsAutoBuildSameLoc = byd.IsAutoBuildSameLoc
-                            bydA.decAmount = bydA.decAmount
+                            bydA.decAmount = Math.Round(bydA.decQty.Value * bydA.decSelling.Value, intDecPlaces)
                             currentBOMList.Add(bydA)
 
                         Next
