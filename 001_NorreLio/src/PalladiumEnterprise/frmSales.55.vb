@@ -40,7 +40,7 @@ Partial Public Class frmSales
                     objKenyaLine.Amount = flxGrid.Item(intRow, 13) * nudExchange.Value
                     objKenyaLine.Price = flxGrid.Item(intRow, 8) * nudExchange.Value
                     objKenyaLine.LineTaxAmount = flxGrid.Item(intRow, 12) * nudExchange.Value
-                    objKenyaLine.LineDiscPer = flxGrid.Item(intRow, 9) * nudExchange.Value
+                    objKenyaLine.LineDiscPer = flxGrid.Item(intRow, 9)
                     objKenyaLine.LineDiscAmount = flxGrid.Item(intRow, 36) * nudExchange.Value
                 Else
                     objKenyaLine.Amount = flxGrid.Item(intRow, 13)
