@@ -92,7 +92,7 @@ Partial Friend Class frmPurchases
         Try
             ' Lowest pending (status 0) priority for each approver group of this document. Only
             ' the first returned row is read below; with no pending row, Rows(0) throws and the
-            ' Catch ends the method without showing an error.
+            ' Catch shows the error and ends the method.
             sqlCmdCurrentAppUserPriority.CommandText = "select MIN(tblApprovalsDocLimit.priorityLevel) as 'CurrentUserPriority', tblPQApprovalsUserTracking.intGroupId as 'GroupId'  from tblPQApprovalsUserTracking(NOLOCK) inner join tblApprovalsDocLimit(NOLOCK) on tblPQApprovalsUserTracking.intGroupId = tblApprovalsDocLimit.intApproverGroupId and tblApprovalsDocLimit.strUserName = tblPQApprovalsUserTracking.strUserName where strOrdPDocID=@SqlDonNumber and intApprovalStatus=0 group by tblPQApprovalsUserTracking.intGroupId"
             sqlCmdCurrentAppUserPriority.Connection = cn
             sqlCmdCurrentAppUserPriority.Parameters.AddWithValue("@SqlDonNumber", strCurrentDocNumber)
@@ -179,6 +179,7 @@ Partial Friend Class frmPurchases
         Catch ex As Exception
             sqlCmdCurrentAppUserPriority.Dispose()
             sqlCmdLastAppUserPriority.Dispose()
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' Closes cn on every path through the Try; the early Exit Sub above runs before the
             ' Try and does not reach this.
