@@ -363,6 +363,7 @@ Partial Public Class frmJournalEntry
             Catch ex As Exception
                 GetCurrentUserCommand.Dispose()
                 GetDocMaxPriorityCommand.Dispose()
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 ' The connection is closed here whether or not it was open before this method ran.
                 If cn.State <> ConnectionState.Closed Then cn.Close()
