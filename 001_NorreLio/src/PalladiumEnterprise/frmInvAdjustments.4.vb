@@ -495,6 +495,7 @@ Partial Public Class frmInvAdjustments
             End If
 
             Dim cr As ReportDocument = New ReportDocument()
+            Try
             cr.Load(strFileName, OpenReportMethod.OpenReportByTempCopy)
 
             ' The data must hold rows before the export, or a NoDataFoundException is thrown.
@@ -569,6 +570,10 @@ Partial Public Class frmInvAdjustments
             ' For example, document IR001 gives "<InternetCache>\IR001.pdf".
             strFile = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "\" & lblDocNumber.Text & ".pdf"
             cr.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, strFile)
+            Finally
+                cr.Close()
+                cr.Dispose()
+            End Try
         End If
 
         Return strFile
