@@ -526,7 +526,7 @@ Partial Public Class winContractBillingInvoices
                     Return
                 End If
                 'Check the Password
-                If objUser(dialog.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(dialog.txtPassword.Text) Then
+                If dialog.lvwUsers.SelectedItems.Count > 0 AndAlso objUser(dialog.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(dialog.txtPassword.Text) Then
                     Exit Do
                 Else
                     System.Windows.MessageBox.Show("Password Failure!", Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Exclamation)
@@ -554,6 +554,8 @@ Partial Public Class winContractBillingInvoices
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
             dgDocItems.Focus()
+        Finally
+            dialog.Dispose()
         End Try
     End Sub
 #End Region
