@@ -76,7 +76,7 @@ Public Class frmDocumentRefChg
                         frmAuth.Dispose()
                         Return
                     End If
-                    If oUsers(frmAuth.lvwUsers.SelectedItems.Item(0).Text).TestPasswordMatches(frmAuth.txtPassword.Text) Then Exit Do
+                    If frmAuth.lvwUsers.SelectedItems.Count > 0 AndAlso oUsers(frmAuth.lvwUsers.SelectedItems.Item(0).Text).TestPasswordMatches(frmAuth.txtPassword.Text) Then Exit Do
 
                     MessageBox.Show("Password Failure!", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     frmAuth.txtPassword.Clear()
@@ -97,6 +97,8 @@ Public Class frmDocumentRefChg
 
             Catch ex As System.Exception
                 mSystemVariables.ErrorDialog.Show(ex, Me, False)
+            Finally
+                frmAuth.Dispose()
             End Try
         End If
     End Sub
