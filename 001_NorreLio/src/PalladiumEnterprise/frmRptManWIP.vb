@@ -72,6 +72,7 @@ Public Class frmRptManWIP
             ' The previous report documents are closed before RefreshForm creates new ones.
             ' Cleanup errors are ignored so a new report can still be built.
             Try
+                CrystalReportViewer1.ReportSource = Nothing
                 If Not cReport Is Nothing Then
                     cReport.Close()
                 End If
