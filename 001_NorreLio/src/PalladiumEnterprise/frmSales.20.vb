@@ -2308,7 +2308,7 @@ Partial Public Class frmSales
                                 Exit Do
                             End If
 
-                            If objUsers.Item(objAuth.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(objAuth.txtPassword.Text) = True Then
+                            If objAuth.lvwUsers.SelectedItems.Count > 0 AndAlso objUsers.Item(objAuth.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(objAuth.txtPassword.Text) = True Then
                                 strUsername = objAuth.lvwUsers.SelectedItems(0).Text
                                 Exit Do
                             Else
@@ -2340,6 +2340,8 @@ Partial Public Class frmSales
                         ErrorDialog.Show(ex, Me, False)
                         flxSales.Focus()
                         Exit Function
+                    Finally
+                        objAuth.Dispose()
                     End Try
                 End If
 
