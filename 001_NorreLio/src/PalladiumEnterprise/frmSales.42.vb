@@ -340,10 +340,8 @@ Partial Public Class frmSales
                                                  "LEFT JOIN tblInvSerialExt ON tblInvIssReqDocDT.strPartNumber = tblInvSerialExt.strPartNumber AND tblInvIssReqDocDTSerial.strSerialNumber = tblInvSerialExt.strSerialNumber " &
                                                  "WHERE tblInvIssReqDocDT.strInvIssReqDocID = @SQDocNumber AND tblInvIssReqDocDT.intLineNo = @SQLineNo ORDER BY lngID", cn)
                     cmdSer.Parameters.AddWithValue("@SQDocNumber", strExistingReqNumber)
-                    ' The grid row index r is passed as the requisition line number, so serials
-                    ' are found only when the requisition's line numbers run 1, 2, 3 without gaps,
-                    ' in grid order.
-                    cmdSer.Parameters.AddWithValue("@SQLineNo", r)
+                    ' Column 0 holds the requisition line number.
+                    cmdSer.Parameters.AddWithValue("@SQLineNo", CInt(flxSales(r, 0)))
 
                     oSerialNumbers = New clSerialNumbers
                     Using oSER As System.Data.DataTableReader = JSqlCommand.ExecuteReader(cmdSer)
