@@ -1,7 +1,7 @@
-' 001's trade discount matrix change report: frmRptMatrixTypeChange lists the tracked changes of
-' the matrix types picked in its setup (one parameter per type), naming what each change was by
-' its type (value from, value to, else the discount), into arMatrixTypeTracking in the viewer;
-' against a CreateDB company on the SQL Server stand-in.
+' 001's trade discount matrix change report: frmRptMatrixTypeChange lists the tracked changes, between
+' the setup's dates, of the matrix types picked in it (one parameter per type), naming what each
+' change was by its type (value from, value to, else the discount), into arMatrixTypeTracking in the
+' viewer; against a CreateDB company on the SQL Server stand-in.
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports NorreLio.Palladium.Common.Settings
@@ -21,6 +21,16 @@ Namespace Reports
 
         <Fact>
         Public Sub ChangesOfThePickedMatrixTypesAreNamedByTheirKind()
+            Assert.Equal({"M1|Retail|Value From|100|120", "M1|Retail|Discount %|5|7.5"}, Changes(Nothing))
+        End Sub
+
+        <Fact>
+        Public Sub OnlyChangesWithinTheSetupsDatesAreListed()
+            Assert.Equal({"M1|Retail|Discount %|5|7.5"}, Changes(#2/2/2026#))
+        End Sub
+
+        ''' <summary>The report's rows for matrix type M1, from the given start date (Nothing: the setup's own).</summary>
+        Private Function Changes(ByVal dteStart As Date?) As String()
             mSysVariables.dteCurrentYearBegan = #1/1/2026#
             mSysVariables.dteCurrentYearEnds = #12/31/2026#
             mSystemVariables.cn = New SqlConnection(server.CreateCompany(
@@ -36,18 +46,18 @@ Namespace Reports
                 ReportViewerRun.ShowViewer(Of frmRptMatrixTypeChangeSetup)(viewer,
                     Sub(setup)
                         setup.lvwMatrixTypes.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "M1").Selected = True
+                        If dteStart.HasValue Then setup.dtpStart.Value = dteStart.Value
                         setup.OK_Button.PerformClick()
                     End Sub)
 
                 Dim report As arMatrixTypeTracking = ReportViewerRun.ReportOf(Of arMatrixTypeTracking)(viewer, "aReport")
-                Assert.Equal({"M1|Retail|Value From|100|120", "M1|Retail|Discount %|5|7.5"},
-                             report.DsMatrixTypeTracking1.tblTradeDiscTracking.Rows.Cast(Of DataRow)().Select(
-                                 Function(r) String.Join("|", r("strMatrixType"), r("strDesc"), r("strSource"),
-                                                          CDec(If(CInt(r("intType")) = 0, r("decDiscValueFrom"), r("decValueFrom"))).ToString("0.##"),
-                                                          CDec(If(CInt(r("intType")) = 0, r("decDiscValueTo"), r("decValueTo"))).ToString("0.##"))).ToArray())
                 Assert.True(viewer.Viewer1.Document.Pages.Count > 0)
+                Return report.DsMatrixTypeTracking1.tblTradeDiscTracking.Rows.Cast(Of DataRow)().Select(
+                    Function(r) String.Join("|", r("strMatrixType"), r("strDesc"), r("strSource"),
+                                             CDec(If(CInt(r("intType")) = 0, r("decDiscValueFrom"), r("decValueFrom"))).ToString("0.##"),
+                                             CDec(If(CInt(r("intType")) = 0, r("decDiscValueTo"), r("decValueTo"))).ToString("0.##"))).ToArray()
             End Using
-        End Sub
+        End Function
 
     End Class
 
