@@ -70,8 +70,8 @@ Partial Public Class frmSales
                     cmCheckerCommand.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
                     ' MIN over no matching rows gives NULL, which comes back as DBNull. Assigning
                     ' DBNull to a String throws, and the outer Catch turns that into the "No
-                    ' further documents found." message. Any other error in this block shows the
-                    ' same message.
+                    ' further documents found." message. Any other error in this block is logged
+                    ' and its own message is shown.
                     strNext = cmCheckerCommand.ExecuteScalar()
                     ' The next number is looked up before the form is cleared, because the query
                     ' starts from txtDocNumber as it stands. If ClearForm returns False, the user
@@ -148,8 +148,11 @@ Partial Public Class frmSales
                 InteropHelper.LogError(ex)
             End Try
 
-        Catch
+        Catch ex As InvalidCastException
             MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            InteropHelper.LogError(ex)
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Try
                 ' Closing is attempted even after an error, and a failure to close is ignored.
@@ -174,8 +177,7 @@ Partial Public Class frmSales
 
     ''' <summary>
     ''' The parameter hides the field of the same name. Only invoices, sales orders and quotes set a
-    ''' query. For other types the command has no text, ExecuteReader throws, the inner Catch
-    ''' swallows it, and no rows are added.
+    ''' query. For other types nothing is read and no rows are added.
     ''' </summary>
     Private Sub FetchDeliveryCosts(ByVal TransactionType As SalesType)
         'Checks if cost of delivery
@@ -189,6 +191,8 @@ Partial Public Class frmSales
                 Case SalesType.SalesOrder, SalesType.Quote
                     cmdDeliveryComments = New SqlCommand("SELECT strPartNumber, strPartDesc, decLineTotInc, strTaxCode, intBillingMethod FROM tblOrderDocDT WHERE bitDelCost = 1 AND strOrdDocID = @SQstrOrdDocID", cn)
                     cmdDeliveryComments.Parameters.AddWithValue("@SQstrOrdDocID", txtDocNumber.Text)
+                Case Else
+                    Return
             End Select
 
             Try
@@ -203,19 +207,18 @@ Partial Public Class frmSales
                             ' description, line total incl., tax code and billing method, all
                             ' stored as text.
                             drRow.Item(0) = True
-                            ' A NULL in any column makes CStr throw. The inner Catch then stops
-                            ' reading, keeping the rows added so far, including the one being
-                            ' filled.
-                            drRow.Item(1) = CStr(rdr(0))
-                            drRow.Item(2) = CStr(rdr(1))
-                            drRow.Item(3) = CStr(rdr(2))
-                            drRow.Item(4) = CStr(rdr(3))
-                            drRow.Item(5) = CStr(rdr(4))
+                            ' A NULL in any column is stored as an empty string.
+                            drRow.Item(1) = rdr(0).ToString()
+                            drRow.Item(2) = rdr(1).ToString()
+                            drRow.Item(3) = rdr(2).ToString()
+                            drRow.Item(4) = rdr(3).ToString()
+                            drRow.Item(5) = rdr(4).ToString()
                         Loop
                     End If
                     rdr.Close()
                 End Using
-            Catch
+            Catch ex As Exception
+                InteropHelper.LogError(ex)
             End Try
         Catch ex As Exception
             Return
