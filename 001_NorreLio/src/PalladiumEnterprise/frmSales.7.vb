@@ -67,6 +67,7 @@ Partial Public Class frmSales
                         cnt = CInt(cmd.ExecuteScalar)
                     Catch ex As Exception
                         ErrorDialog.Show(ex, Me, False)
+                        Exit Sub
                     End Try
 
                     If cnt > 0 Then
