@@ -140,6 +140,8 @@ Partial Public Class frmSales
                     flxSales.Focus()
                     blnLoadingOrConverting = False
                     Exit Sub
+                Finally
+                    oAuthorization.Dispose()
                 End Try
             End If
             '******************************************************************* End Authorization
