@@ -73,6 +73,7 @@ Partial Public Class frmSales
 
         ' The chosen date range is kept on OK and on cancel, so the next picker opens with the
         ' same range.
+        Try
         If frmDocSelector.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             dtePickerStartDate = frmDocSelector.dtpStart.Value
             dtePickerEndDate = frmDocSelector.dtpEnd.Value
@@ -177,6 +178,9 @@ Partial Public Class frmSales
             dtePickerEndDate = frmDocSelector.dtpEnd.Value
             Exit Sub
         End If
+        Finally
+            frmDocSelector.Dispose()
+        End Try
 
         ' The buyout cost button is enabled only while the record button is enabled.
         If GridContainsBuyout() And btnRecord.Enabled Then
