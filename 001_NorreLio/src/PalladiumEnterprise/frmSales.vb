@@ -388,6 +388,7 @@ Partial Public Class frmSales
 
         ' The shared mSystemVariables.cn is replaced on every construction. The sync check below
         ' therefore runs against this form's connection string.
+        If mSystemVariables.cn IsNot Nothing Then mSystemVariables.cn.Close()
         mSystemVariables.cn = New SqlConnection(strConnString)
 
         Try
