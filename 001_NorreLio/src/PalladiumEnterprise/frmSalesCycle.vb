@@ -81,7 +81,7 @@ Public Class frmSalesCycle
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Dim frm As New frmCustomerPickerNew(True, "", False, "", "", Date.MinValue, False, Nothing)
+        Using frm As New frmCustomerPickerNew(True, "", False, "", "", Date.MinValue, False, Nothing)
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Dim lintCounter As Integer
             Dim lstrNumber As String
@@ -108,6 +108,7 @@ Public Class frmSalesCycle
                 mSystemVariables.ErrorDialog.Show(ex, Me, False)
             End Try
         End If
+        End Using
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
@@ -337,16 +338,16 @@ Public Class frmSalesCycle
     Private Sub flxSales_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxSales.CellButtonClick
         Try
             If e.Col = 1 Then
-                Dim SelForm As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.ItemService, "", strAutoSearch, False, "REGULAR", "", False, False, "", False, "")
+                Using SelForm As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.ItemService, "", strAutoSearch, False, "REGULAR", "", False, False, "", False, "")
                 strAutoSearch = ""
                 SelForm.ShowList = True
                 If SelForm.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
                 PopulateResultsToGrid(e.Row, e.Col, SelForm)
-                SelForm.Dispose()
+                End Using
             ElseIf e.Col = 4 Then
                 'Price Selection
                 If Len(CStr(flxSales(e.Row, 1))) = 0 Then Exit Sub
-                Dim SelForm As New frmSalesPrice
+                Using SelForm As New frmSalesPrice
 
                 Try
                     If cn.State <> ConnectionState.Open Then cn.Open()
@@ -383,6 +384,7 @@ Public Class frmSalesCycle
                 flxSales(e.Row, 4) = CDec(SelForm.lvwPrices.SelectedItems.Item(0).SubItems(1).Text)
                 ' Re-runs the price rules, for example the sign check, on the chosen price.
                 FlxAfterEdit(4, e.Row)
+                End Using
             End If
         Catch ex As Exception
             ' Any error in a picker path clears the row, and the Finally still keeps a trailing
