@@ -284,8 +284,7 @@ Public Class frmSalesCycleRun
                     ' Update status to show this item has been completed
                     Try
                         ' The row is marked complete before the batch flag is written. Errors in
-                        ' this block are swallowed, so the row shows success even if the flag
-                        ' update failed.
+                        ' this block mark the row as failed, with the error shown in column 4.
                         If cn.State <> ConnectionState.Open Then cn.Open()
 
                         ' Set the image status of this invoice
@@ -331,7 +330,9 @@ Public Class frmSalesCycleRun
                             SQLcmd.ExecuteNonQuery()
                         End If
 
-                    Catch
+                    Catch ex As Exception
+                        item.ImageIndex = 2
+                        item.SubItems(4).Text = ex.Message
                     Finally
                         Try
                             If cn.State <> ConnectionState.Closed Then cn.Close()
