@@ -217,18 +217,26 @@ Public Class frmSalesCycles
                 sqlTrans = cn.BeginTransaction
                 'Do our delete of child records all in one swoop
                 Dim sqlComm As SqlClient.SqlCommand
+                Dim oLastProcDate As Object = System.DBNull.Value
+                sqlComm = New SqlClient.SqlCommand("SELECT * FROM tblCycles WHERE strCycName = @SQCycName", cn, sqlTrans)
+                sqlComm.Parameters.AddWithValue("@SQCycName", lvwCycles.SelectedItems(0).Text)
+                Using oRD As SqlClient.SqlDataReader = sqlComm.ExecuteReader
+                    If oRD.Read Then oLastProcDate = oRD.Item(2)
+                    oRD.Close()
+                End Using
+
                 ' Only the tblCycles row is deleted here. The customers and items are then
                 ' inserted again under the current name.
                 sqlComm = New SqlClient.SqlCommand("DELETE FROM tblCycles WHERE strCycName = @SQCycName", cn, sqlTrans)
                 sqlComm.Parameters.AddWithValue("@SQCycName", lvwCycles.SelectedItems(0).Text)
                 sqlComm.ExecuteNonQuery()
 
-                ' Saving an edit writes NULL again for the last processed date, so the cycle shows
-                ' " --- " until it is run again.
+                ' Saving an edit writes back the last processed date read above, so the cycle keeps
+                ' its history.
                 sqlComm = New SqlClient.SqlCommand("INSERT INTO tblCycles VALUES (@SQstrCycName,@SQstrReference,@SQdteLastProcDate)", cn, sqlTrans)
                 sqlComm.Parameters.AddWithValue("@SQstrCycName", fcyc.txtCycName.Text)
                 sqlComm.Parameters.AddWithValue("@SQstrReference", fcyc.txtReference.Text)
-                sqlComm.Parameters.AddWithValue("@SQdteLastProcDate", System.DBNull.Value)
+                sqlComm.Parameters.AddWithValue("@SQdteLastProcDate", oLastProcDate)
                 sqlComm.ExecuteNonQuery()
 
                 For Each oItem As ListViewItem In fcyc.lvwCustomers.Items
