@@ -249,12 +249,12 @@ Partial Public Class frmSalesDeliveryAdvice
                                 End If
                             Else
                                 NewRow.Item(10) = CDec(!decEaIncTaxF)
-                                If CDec(!decEaIncTaxFGRV) = Decimal.Zero Then
+                                If CDec(!decEaIncTaxF) = Decimal.Zero Then
                                     blnAnyZeroPrice = True
                                 End If
                             End If
 
-                            If Not IsDBNull(!strTaxCodeGRV) Then
+                            If Not IsDBNull(!strTaxCode) Then
                                 NewRow.Item(12) = CStr(!strTaxCode)
                             Else
                                 NewRow.Item(12) = ""
@@ -554,7 +554,7 @@ Partial Public Class frmSalesDeliveryAdvice
                 For j As Integer = 0 To Bins.Count - 1
                     Dim cmdUpdateFromDA As New SqlCommand("SELECT decQty FROM tblOrderDocPGDTBin Where strOrdPGDocID = @SQstrOrdDADocID AND intLineNo = @SQintLineNo AND lngBinId = @SQlngBinId", mSystemVariables.cn)
                     cmdUpdateFromDA.Parameters.AddWithValue("@SQstrOrdDADocID", GRVDocNumber)
-                    cmdUpdateFromDA.Parameters.AddWithValue("@SQintLineNo", intLoop)
+                    cmdUpdateFromDA.Parameters.AddWithValue("@SQintLineNo", CInt(flxSales.Item(intLoop, 66)))
                     cmdUpdateFromDA.Parameters.AddWithValue("@SQlngBinId", CLng(Bins2(j)))
                     ' ExecuteScalar returns Nothing when no tblOrderDocPGDTBin row matches, and
                     ' CDec(Nothing) is 0, so a missing bin gives a quantity of 0.
@@ -984,7 +984,7 @@ FoundPartPrevious:
 
                                                     ' Only look at multiple for pick serials
                                                     If CStr(flxSales.Item(intLoop, 6)) <> "<Multiple>" Then
-                                                        NewSerialLine.BinID = CLng(flxSales.Item(intLoop, 59))
+                                                        NewSerialLine.BinID = If(String.IsNullOrEmpty(CStr(flxSales.Item(intLoop, 59))), 0L, CLng(flxSales.Item(intLoop, 59)))
                                                         NewSerialLine.Bin = CStr(flxSales.Item(intLoop, 6))
                                                     Else
                                                         NewSerialLine.BinID = CLng(.Item(9))
@@ -1050,9 +1050,10 @@ FoundPartPrevious:
         Else
 
             ' Get total GRV pick tickets
+            Dim dctPkTkItems As New Dictionary(Of String, Decimal)
+            Try
             If cn.State <> ConnectionState.Open Then cn.Open()
 
-            Dim dctPkTkItems As New Dictionary(Of String, Decimal)
 
             'Retrieve pick ticketed qty, group lines without serial
             Dim cmdGetPKQty As New SqlCommand("" &
@@ -1074,6 +1075,12 @@ FoundPartPrevious:
 
                 orsGetPKQty.Close()
             End Using
+            Finally
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch ex As Exception
+                End Try
+            End Try
 
             For Each kvpPKItem As KeyValuePair(Of String, Decimal) In dctPkTkItems
                 Dim intLineNo As String = kvpPKItem.Key.Split("|"c)(0)
@@ -1157,7 +1164,7 @@ FoundPartPrevious:
 
                                                 ' Only look at multiple for pick serials
                                                 If CStr(flxSales.Item(intLoop, 6)) <> "<Multiple>" Then
-                                                    NewSerialLine.BinID = CLng(flxSales.Item(intLoop, 59))
+                                                    NewSerialLine.BinID = If(String.IsNullOrEmpty(CStr(flxSales.Item(intLoop, 59))), 0L, CLng(flxSales.Item(intLoop, 59)))
                                                     NewSerialLine.Bin = CStr(flxSales.Item(intLoop, 6))
                                                 Else
                                                     NewSerialLine.BinID = CLng(.Item(9))
