@@ -419,7 +419,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                                     Row(55) = CDec(.Item("decBuyoutCost"))
 
-                                    If IsNothing(.Item("uidTransactionFieldID")) Then
+                                    If IsDBNull(.Item("uidTransactionFieldID")) Then
                                         Row(56) = Guid.NewGuid()
                                     Else
                                         Row(56) = Guid.Parse(.Item("uidTransactionFieldID").ToString)
@@ -441,8 +441,8 @@ Namespace NorreLio.PalladiumEnterprise
                                         Row(66) = 0
 
                                     Else
-                                        Row(65) = CStr(IIf(IsNothing(.Item("strGRVDocNum")), "", .Item("strGRVDocNum")))
-                                        Row(66) = CInt(IIf(IsNothing(.Item("intGRVLineNo")), 0, .Item("intGRVLineNo")))
+                                        Row(65) = CStr(IIf(IsDBNull(.Item("strGRVDocNum")), "", .Item("strGRVDocNum")))
+                                        Row(66) = CInt(IIf(IsDBNull(.Item("intGRVLineNo")), 0, .Item("intGRVLineNo")))
                                     End If
 
 
@@ -586,7 +586,7 @@ Namespace NorreLio.PalladiumEnterprise
                                                      & "LEFT JOIN tblInvSerialExt ON tblOrderDocDADT.strPartNumber = tblInvSerialExt.strPartNumber AND tblOrderDocDADTSerial.strSerialNumber = tblInvSerialExt.strSerialNumber " _
                                                      & "WHERE tblOrderDocDADT.strOrdDADocID = @SQDocNumber AND tblOrderDocDADT.intLineNo = @SQLineNo ORDER BY lngID", cn)
                             cmd3.Parameters.AddWithValue("@SQDocNumber", DocNumber)
-                            cmd3.Parameters.AddWithValue("@SQLineNo", intCount)
+                            cmd3.Parameters.AddWithValue("@SQLineNo", CInt(.Item(intCount, 60)))
 
                             ' A new collection for each serial row, so each row's UserData holds
                             ' only its own serials.
