@@ -454,6 +454,7 @@ Partial Public Class frmSalesDeliveryAdvice
                 blnDelCostLine = False
             End If
         Catch ex As Exception
+            blnDelCostLine = False
             ErrorDialog.Show(ex, Me, False)
         Finally
             Try
