@@ -64,7 +64,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         decDeliveryCostTotal += oTaxLine.ReturnSubTotal
                         decDeliveryVATTotal += oTaxLine.ReturnTotalTax
                     Catch ex As Exception
-
+                        ErrorDialog.Show(ex, Me, False)
                     End Try
                 Next dtrow
                 ' Closes the connection even if it was already open on entry.
@@ -376,6 +376,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         Catch ex As Exception
                             ErrorDialog.Show(ex, Me, False)
                             Close()
+                            Exit Sub
                         Finally
                             Try
                                 If cn.State <> ConnectionState.Closed Then cn.Close()
