@@ -253,7 +253,7 @@ Partial Public Class frmSalesDeliveryAdvice
                             strBinCode = strBinCode & "," & CStr(binPicker.dtLocationBin.Rows(intBinLocationDTROWSCount)("strBinCode"))
                             strBinId = strBinId & "," & CStr(binPicker.dtLocationBin.Rows(intBinLocationDTROWSCount)("lngBinId"))
                         Else
-                            Dim removeIndex As Integer = listInvBinExtRowId.FindIndex(Function(x) x.strPartNumber = CStr(binPicker.dtLocationBin.Rows(intBinLocationDTROWSCount)("strBinCode")))
+                            Dim removeIndex As Integer = listInvBinExtRowId.FindIndex(Function(x) x.intRowId = CInt(flxSales.Item(row, COL_ROWID)) AndAlso x.strPartNumber = strPartNumber AndAlso x.strBinCode = CStr(binPicker.dtLocationBin.Rows(intBinLocationDTROWSCount)("strBinCode")))
 
                             If removeIndex > -1 Then listInvBinExtRowId.Remove(listInvBinExtRowId(removeIndex))
                         End If
@@ -299,7 +299,7 @@ Partial Public Class frmSalesDeliveryAdvice
     End Sub
     ''' <summary>
     ''' Charges decQty against the matching bin's decAvail and records it in listInvBinExtRowId. If
-    ''' an entry already exists for the same location, part and bin, its old quantity is credited
+    ''' an entry already exists for the same row, location, part and bin, its old quantity is credited
     ''' back first, so a re-issue nets only the difference. Example: decAvail 10, first issue 3
     ''' leaves 7; re-issuing 5 gives 7 - 5 + 3 = 5, and the entry now holds 5. If the bin is not in
     ''' listInvBinExt, nothing is charged or recorded.
@@ -311,9 +311,9 @@ Partial Public Class frmSalesDeliveryAdvice
             If binIndex > -1 Then
                 listInvBinExt(binIndex).decAvail -= decQty
                 ' This lookup matches on location, part and bin code with = rather than the
-                ' case-insensitive comparison used for the bin above, and it does not filter by
+                ' case-insensitive comparison used for the bin above, and it also filters by
                 ' row id.
-                Dim rowIndex As Integer = listInvBinExtRowId.FindIndex(Function(x) x.strLocName = CStr(flxSales.Item(row, COL_LOCNAME)) AndAlso x.strPartNumber = strPartNumber AndAlso x.strBinCode = invBinExt.strBinCode)
+                Dim rowIndex As Integer = listInvBinExtRowId.FindIndex(Function(x) x.intRowId = invBinExt.intRowId AndAlso x.strLocName = CStr(flxSales.Item(row, COL_LOCNAME)) AndAlso x.strPartNumber = strPartNumber AndAlso x.strBinCode = invBinExt.strBinCode)
                 If rowIndex > -1 Then
                     listInvBinExt(binIndex).decAvail += listInvBinExtRowId(rowIndex).decIssueQty
                     listInvBinExtRowId(rowIndex).decIssueQty = decQty
