@@ -355,8 +355,10 @@ Partial Public Class frmSalesDeliveryAdvice
             Else
                 dtePickerStartDate = dlg.dtpStart.Value
                 dtePickerEndDate = dlg.dtpEnd.Value
+                dlg.Dispose()
                 Exit Sub
             End If
+            dlg.Dispose()
             LoadDeliveryAdvice(strTmpDocID)
         End If
     End Sub
