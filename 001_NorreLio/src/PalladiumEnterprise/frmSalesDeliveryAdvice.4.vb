@@ -516,6 +516,13 @@ Partial Public Class frmSalesDeliveryAdvice
                         intCount = CInt(cmdCheckCount.ExecuteScalar)
                     Catch ex As Exception
                         ErrorDialog.Show(ex, Me)
+                        Exit Sub
+                    Finally
+                        Try
+                            If cn.State <> ConnectionState.Closed Then cn.Close()
+                        Catch
+
+                        End Try
                     End Try
                     ' When receipts exist and the prefix is neither SO- nor CR-, nothing happens:
                     ' no message is shown and the document is not removed.
