@@ -62,6 +62,7 @@ Partial Public Class frmSalesDeliveryAdvice
                 End If
             End If
 
+            Dim salDelAdv As ReportDocument = Nothing
             Try
 
                 ' A changed tax code blocks printing before the connection is opened. The
@@ -74,7 +75,7 @@ Partial Public Class frmSalesDeliveryAdvice
 
                 Dim CRFormsSet As New clFormsSets
                 Dim strFormFile As String = CRFormsSet.DA
-                Dim salDelAdv As New ReportDocument
+                salDelAdv = New ReportDocument
                 ' The form file path comes from clFormsSets.DA. The report is loaded from a
                 ' temporary copy, so the form file itself is not opened for writing.
                 salDelAdv.Load(strFormFile, OpenReportMethod.OpenReportByTempCopy)
@@ -194,6 +195,7 @@ Partial Public Class frmSalesDeliveryAdvice
             Finally
                 Try
                     If Not cn.State = ConnectionState.Closed Then cn.Close()
+                    If Not salDelAdv Is Nothing Then salDelAdv.Close()
                 Catch
                 End Try
             End Try
@@ -352,8 +354,9 @@ Partial Public Class frmSalesDeliveryAdvice
                 Try
                     If Not salDelAdv Is Nothing Then salDelAdv.Close()
 
-                    ' The viewer control is disposed here, after the report document is closed.
+                    ' The viewer control and its form are disposed here, after the report document is closed.
                     FormCRViewer.cvrReportView.Dispose()
+                    FormCRViewer.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -420,6 +423,7 @@ Partial Public Class frmSalesDeliveryAdvice
             End If
 
 
+            Dim salOrder As ReportDocument = Nothing
             Try
 
                 If blnTaxCodeChanged Then Throw New InvalidUserOperationException("Tax Codes have been amended within the Tax Code Update Function." & vbCrLf & vbCrLf & "This Document needs to be Adjusted before Emailing can be Actioned.")
@@ -429,7 +433,7 @@ Partial Public Class frmSalesDeliveryAdvice
 
                 Dim CRFormsSet As New clFormsSets
                 Dim strFormFile As String = CRFormsSet.DA
-                Dim salOrder As New ReportDocument
+                salOrder = New ReportDocument
                 salOrder.Load(strFormFile, OpenReportMethod.OpenReportByTempCopy)
 
                 Dim dsOrdDelAdv As dsDeliveryAdvice = uFillData(mSysVariables.PL_LogoARDeliveryAdvices)
@@ -549,6 +553,7 @@ Partial Public Class frmSalesDeliveryAdvice
 
                 Try
                     If Not cn.State = ConnectionState.Closed Then cn.Close()
+                    If Not salOrder Is Nothing Then salOrder.Close()
                 Catch
 
                 End Try
