@@ -482,7 +482,7 @@ Partial Public Class frmSalesDeliveryAdvice
                     End If
                     nudSubTotal.Value = decSubTotal
                     nudDiscount.Value = decDiscount
-                    decSubTotal += Math.Round(decSubTotal * (nudDiscountPerc.Value / 100), 2) * -1
+                    decSubTotal += decDiscount
                     decDiscountTax = Math.Round(decTax * (nudDiscountPerc.Value / 100), 2) * -1
                 Else
                     nudSubTotal.Value = decSubTotal
