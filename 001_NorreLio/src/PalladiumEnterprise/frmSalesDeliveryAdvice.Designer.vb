@@ -1341,7 +1341,7 @@ Partial Class frmSalesDeliveryAdvice
         Me.mnuReceivingProjects.Image = My.Resources.Resources.Hardhat
         Me.mnuReceivingProjects.Name = "mnuReceivingProjects"
         Me.mnuReceivingProjects.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+            Or System.Windows.Forms.Keys.J), System.Windows.Forms.Keys)
         Me.mnuReceivingProjects.Size = New System.Drawing.Size(283, 26)
         Me.mnuReceivingProjects.Text = "Projects (Allocate / View)"
         '
