@@ -22,6 +22,7 @@ Partial Class frmSalesDocPicker
                     e.Cancel = True
                     EnableDisableOKButton()
                 ElseIf CDec(flxSalesDoc.Item(e.Row, 10)) = 0 Then
+                    flxSalesDoc.Item(e.Row, 12) = 0
                     flxSalesDoc.Item(e.Row, 3) = False
                     e.Cancel = True
                     EnableDisableOKButton()
@@ -36,9 +37,10 @@ Partial Class frmSalesDocPicker
             ElseIf e.Col = 3 Then
                 'Check Box
                 If CBool(flxSalesDoc.Item(e.Row, 3)) = False Then
-                    ' Unchecking resets the invoice quantity to 0, while column 12 keeps its
+                    ' Unchecking resets the invoice quantity to 0, and column 12 records that
                     ' value.
                     flxSalesDoc.Item(e.Row, 10) = 0
+                    flxSalesDoc.Item(e.Row, 12) = 0
                 End If
                 EnableDisableOKButton()
             Else
