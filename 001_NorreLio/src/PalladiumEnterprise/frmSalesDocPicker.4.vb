@@ -962,7 +962,7 @@ Partial Class frmSalesDocPicker
                         ' strOrdDocID.
                         If invToFind = TypeToFind.PickTicketsNew Or invToFind = TypeToFind.PickTicketsPicked Then
                             strSQL += " ORDER BY tblPickTickets.strPkTkDocID DESC"
-                        ElseIf invToFind = TypeToFind.Invoices Or invToFind = TypeToFind.CreditNotes Then
+                        ElseIf invToFind = TypeToFind.Invoices Or invToFind = TypeToFind.CreditNotes Or invToFind = TypeToFind.ApplyToCreditNote Then
                             strSQL += " ORDER BY strInvDocID DESC"
                         ElseIf invToFind = TypeToFind.ContractBillInvoice Then
                             strSQL += " ORDER BY strContDocID DESC"
