@@ -364,6 +364,7 @@ Partial Public Class frmSalesImportExport
                         decDeliveryCostLineTotal = 0
                     End If
                 Catch ex3 As Exception
+                    Throw
                 End Try
 
             End If
