@@ -204,6 +204,9 @@ Partial Public Class frmSalesImportExport
         Catch ex As Exception
             Throw ex
         Finally
+            If blnCloseCn = True AndAlso cn.State <> ConnectionState.Closed Then
+                cn.Close()
+            End If
         End Try
     End Sub
 #End Region
@@ -239,7 +242,7 @@ Partial Public Class frmSalesImportExport
                     ' and an empty description.
                     If CStr(pmdr(1)) <> "0" Then
                         strAccount = pmdr(1)            ' GET GL CODE
-                        strGLDesc = pmdr(2)             'GET GL DESC
+                        strGLDesc = pmdr(2).ToString()  'GET GL DESC
                     End If
                 End While
                 pmdr.Close()
@@ -258,7 +261,8 @@ Partial Public Class frmSalesImportExport
             End With
 
         Catch Ex As Exception
-
+            strAccountNo = "0000-0000"
+            strAccountDesc = ""
         Finally
             ' CHECK IF CONNECTION IS 'CLOSED'
             Try
