@@ -188,6 +188,10 @@ Partial Public Class frmSalesImportExport
                                 ' Line numbers follow on from the lines already on the order, so
                                 ' they run in the order lines are added.
                                 oNewLine.LineNo = oSalesOrder.Lines.Count + 1
+                                strPart = Convert.ToString(drDelCost("strPartNumber"))
+                                Dim cmdDesc As New SqlClient.SqlCommand("SELECT strDesc FROM tblInv WHERE strPartNumber = @SQPart", cn, Trans)
+                                cmdDesc.Parameters.AddWithValue("@SQPart", strPart)
+                                strPartDesc = Convert.ToString(cmdDesc.ExecuteScalar)
                                 oNewLine.Location = FetchInvLocation(strPart, False, "", Trans)
                                 oNewLine.PartDesc = strPartDesc
                                 oNewLine.SellFromStock = 1
