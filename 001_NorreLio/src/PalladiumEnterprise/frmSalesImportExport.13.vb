@@ -220,6 +220,7 @@ Partial Public Class frmSalesImportExport
                 If Not IsNothing(rRtn) AndAlso Not IsNothing(kenyaTransacton) Then
                     Dim AddEFDInvoiceDetailsForKenya As New SqlClient.SqlCommand
                     AddEFDInvoiceDetailsForKenya.Connection = cn
+                    AddEFDInvoiceDetailsForKenya.Transaction = transaction
                     AddEFDInvoiceDetailsForKenya.CommandText = "AddEFDInvoiceDetailsForKenya"
                     AddEFDInvoiceDetailsForKenya.CommandType = CommandType.StoredProcedure
                     AddEFDInvoiceDetailsForKenya.Parameters.AddWithValue("InvoiceDoc", kenyaTransacton.OriginalDocNumber)
