@@ -42,10 +42,10 @@ Partial Public Class frmSalesImportExport
                     ' Optional field labels are read by column position 96 and 97 of tblOptFields,
                     ' so reordering that table's columns changes which names appear. If several
                     ' rows exist, the last non-empty value wins.
-                    If Len(CStr(rd.Item(96))) > 0 Then
+                    If Len(Convert.ToString(rd.Item(96))) > 0 Then
                         optField13.Text = rd.Item(96)
                     End If
-                    If Len(CStr(rd.Item(97))) > 0 Then
+                    If Len(Convert.ToString(rd.Item(97))) > 0 Then
                         optField14.Text = rd.Item(97)
 
                     End If
@@ -67,6 +67,7 @@ Partial Public Class frmSalesImportExport
             DefaultOptions = db.GetDefaultNotesForVB()
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, strFormText)
 
         Finally
 
