@@ -163,6 +163,7 @@ Partial Public Class frmSalesImportExport
                             ds.Close()
                         End Using
                     Catch ex As Exception
+                        Throw
                     Finally
                         Try
                             If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -209,7 +210,7 @@ Partial Public Class frmSalesImportExport
                                         ' On a match, the system part number replaces the file's
                                         ' barcode in the Item Barcode column.
                                         strItemBarcode = ds(0)
-                                        strItemDescription = ds(1)
+                                        strItemDescription = Convert.ToString(ds(1))
                                         decSystemPrice = ds(2)
                                     Loop
 
@@ -227,7 +228,7 @@ Partial Public Class frmSalesImportExport
                                         If ds2.HasRows = True Then
                                             Do While ds2.Read()
                                                 strItemBarcode = ds2(0)
-                                                strItemDescription = ds2(1)
+                                                strItemDescription = Convert.ToString(ds2(1))
                                                 decSystemPrice = ds2(2)
                                             Loop
 
@@ -244,6 +245,7 @@ Partial Public Class frmSalesImportExport
                             End Using
 
                         Catch ex As Exception
+                            Throw
                         Finally
                             Try
                                 ' The connection is closed after every lookup, even on error, so
