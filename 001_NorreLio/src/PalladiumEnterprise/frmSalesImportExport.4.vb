@@ -63,7 +63,7 @@ Partial Public Class frmSalesImportExport
 
                 'Commencing validation & method of selection
 
-                If flxImportExport.Cols.Count = 0 Then
+                If flxImportExport.Cols.Count <= 1 Then
                     Throw New Settings.ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
                 End If
 
@@ -466,7 +466,7 @@ Partial Public Class frmSalesImportExport
                     End If
 
                     'Cleared
-                    If IsNothing(flxImportExport(nRow, 6)) Then
+                    If IsNothing(flxImportExport(nRow, 6)) OrElse CStr(flxImportExport(nRow, 6)).Length = 0 Then
                         flxImportExport(nRow, 6) = False
                     End If
 
@@ -481,7 +481,7 @@ Partial Public Class frmSalesImportExport
                     End If
 
                     'is foreign
-                    If IsNothing(flxImportExport(nRow, 7)) Then
+                    If IsNothing(flxImportExport(nRow, 7)) OrElse CStr(flxImportExport(nRow, 7)).Length = 0 Then
                         flxImportExport(nRow, 7) = False
                     End If
 
