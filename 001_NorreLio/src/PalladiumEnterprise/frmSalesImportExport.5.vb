@@ -81,7 +81,7 @@ Partial Public Class frmSalesImportExport
             Next
 
             'Check for blank file
-            If flxImportExport.Cols.Count = 0 Then
+            If flxImportExport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
 
