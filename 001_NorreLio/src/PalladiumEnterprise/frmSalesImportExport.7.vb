@@ -671,7 +671,7 @@ Partial Public Class frmSalesImportExport
             Next
 
             'flxImportExportSerialLot
-            For col As Int32 = flxImportExportSerialLot.Cols.Count - 1 To 5 Step -1
+            For col As Int32 = flxImportExportSerialLot.Cols.Count - 1 To 8 Step -1
                 flxImportExportSerialLot.Cols.Remove(col)
             Next
 
@@ -790,7 +790,7 @@ Partial Public Class frmSalesImportExport
                 ' CBool accepts True or False text and numeric values, where any nonzero value is
                 ' True. Anything it cannot convert is reported as a row error instead of a cast
                 ' error.
-                If IsNothing(flxImportExport(rowIndex, 25)) = True Then
+                If IsNothing(flxImportExport(rowIndex, 25)) = True OrElse CStr(flxImportExport(rowIndex, 25)).Length = 0 Then
                     flxImportExport(rowIndex, 25) = False
                 End If
                 Dim bolIsForeignCk As Boolean = False
@@ -917,6 +917,8 @@ Partial Public Class frmSalesImportExport
             ' This runs on every exit path, including a cancelled dialog and an error, so the main
             ' grid never stays with redraw turned off.
             flxImportExport.Redraw = True
+            flxImportExportBin.Redraw = True
+            flxImportExportSerialLot.Redraw = True
 
         End Try
     End Sub
