@@ -211,6 +211,9 @@ Partial Public Class frmSalesImportExport
             End If
         Catch ex As Exception
             ' Orders recorded before the error stay recorded, and the rest are not created.
+            If sImportForm IsNot Nothing AndAlso Not sImportForm.IsDisposed Then
+                sImportForm.Dispose()
+            End If
             ErrorDialog.Show(ex, Me, False)
         Finally
             Try
