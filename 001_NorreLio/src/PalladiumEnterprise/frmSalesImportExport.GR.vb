@@ -308,9 +308,9 @@ Partial Public Class frmSalesImportExport
             dblQty = oSalesOrder.Lines(i).Qty
             dblPrice = 0
 
-            ' Any nonzero line discount percentage also selects the inclusive unit price, even
-            ' when the tax code is not tax-inclusive.
-            If blnTaxIncl Or oSalesOrder.Lines(i).LineDiscPerc <> 0 Then
+            ' Only a tax-inclusive code selects the inclusive unit price; all others use the
+            ' exclusive unit price.
+            If blnTaxIncl Then
                 dblPrice = IIf(oSalesOrder.IsForeign, oSalesOrder.Lines(i).UnitPriceIncIF, oSalesOrder.Lines(i).PriceEaInc)
             Else
                 dblPrice = IIf(oSalesOrder.IsForeign, oSalesOrder.Lines(i).PriceEaExcF, oSalesOrder.Lines(i).PriceEaExc)
@@ -385,7 +385,7 @@ Partial Public Class frmSalesImportExport
                 End If
 
             Else
-                If (dblPrice <> IIf(oSalesOrder.IsForeign, oSalesOrder.Lines(i).LineTotalIncIF, oSalesOrder.Lines(i).LineTotInc)) Then
+                If (dblPrice <> IIf(oSalesOrder.IsForeign, oSalesOrder.Lines(i).LineTotExcF, oSalesOrder.Lines(i).LineTotExc)) Then
                     If oSalesOrder.IsForeign Then
                         Throw New Palladium.Common.Settings.InvalidUserOperationException(String.Format("Line# {0}: Foreign Amounts are not balanced", oSalesOrder.Lines(i).ActualGridNoForImport))
                     Else
