@@ -109,8 +109,8 @@ Public Class frmSalesInterestView
             'Reset the Grid
             Me.flxRunTrans.Rows.Count = 1
 
-            ' Redraw stays off while rows and totals are added and is turned back on only after
-            ' the totals are in.
+            ' Redraw stays off while rows and totals are added and is turned back on after the
+            ' totals are in, or in Finally if loading stops early.
             Me.flxRunTrans.Redraw = False
 
             Dim dsRun As New SqlCommand("SELECT strDocNumber, dteIntFromDate, decDocAmount, intIntDays, decIntAmtExcl, decIntAmtTax, decIntAmtIncl FROM tblIntBillTrackingDT WHERE lngIntBillTrackID = @SQTrackID", cn)
@@ -154,6 +154,7 @@ Public Class frmSalesInterestView
             Call ErrorDialog.Show(ex, Me, False)
 
         Finally
+            Me.flxRunTrans.Redraw = True
             'clean up  and  trap  close  errors
             Try
                 ' This closes the shared connection even if it was already open on entry. Close
