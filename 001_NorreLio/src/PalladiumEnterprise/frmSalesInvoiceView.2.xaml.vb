@@ -94,7 +94,7 @@ Partial Public Class frmSalesInvoiceView
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
-        If Not DocNumber Is Nothing OrElse RevisionNumber <= 0 Then
+        If Not DocNumber Is Nothing Then
             '/// Display company name on form. v1.0.5
             tslCoName.Text = mSysVariables.PL_CurrentCompanyName
             docnum = DocNumber
@@ -389,7 +389,7 @@ Partial Public Class frmSalesInvoiceView
             End Using
 
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, parentForm, False)
         End Try
 
 
