@@ -47,6 +47,7 @@ Partial Public Class frmSalesInvoiceView
 			Catch ex As Exception
 			End Try
 		Catch ex As Exception
+			System.Windows.MessageBox.Show(ex.Message)
 		Finally
 			Try
 				If mSystemVariables.cn.State <> ConnectionState.Closed Then
@@ -323,6 +324,7 @@ Partial Public Class frmSalesInvoiceView
 				End If
 
 			Catch ex As Exception
+				System.Windows.MessageBox.Show(ex.Message)
 			Finally
 				' The connection is closed here even if it was already open on entry.
 				Try
