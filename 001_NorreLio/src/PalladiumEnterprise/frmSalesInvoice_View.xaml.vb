@@ -47,18 +47,18 @@ Partial Public Class frmSalesInvoiceView
                             blnDiscountInclusive = dr(27)
                         End If
                         txtReference.Text = Convert.ToString(dr(11))
-                        txtField1.Text = dr(34)
-                        txtField2.Text = dr(35)
-                        txtField3.Text = dr(36)
-                        txtField4.Text = dr(37)
-                        txtField5.Text = dr(38)
-                        txtField6.Text = dr(39)
-                        txtField7.Text = dr(40)
-                        txtField8.Text = dr(41)
-                        txtField9.Text = dr(42)
-                        txtField10.Text = dr(43)
-                        txtField11.Text = dr(44)
-                        txtField12.Text = dr(45)
+                        txtField1.Text = Convert.ToString(dr(34))
+                        txtField2.Text = Convert.ToString(dr(35))
+                        txtField3.Text = Convert.ToString(dr(36))
+                        txtField4.Text = Convert.ToString(dr(37))
+                        txtField5.Text = Convert.ToString(dr(38))
+                        txtField6.Text = Convert.ToString(dr(39))
+                        txtField7.Text = Convert.ToString(dr(40))
+                        txtField8.Text = Convert.ToString(dr(41))
+                        txtField9.Text = Convert.ToString(dr(42))
+                        txtField10.Text = Convert.ToString(dr(43))
+                        txtField11.Text = Convert.ToString(dr(44))
+                        txtField12.Text = Convert.ToString(dr(45))
                         If Not dr.IsDBNull(49) Then
                             dtpField13.SelectedDate = CDate(dr(49))
                         End If
@@ -66,15 +66,14 @@ Partial Public Class frmSalesInvoiceView
                             dtpField14.SelectedDate = CDate(dr(50))
                         End If
 
-                        txtNotes.Text = dr(18)
+                        txtNotes.Text = Convert.ToString(dr(18))
                         If Not dr.IsDBNull(32) Then
                             txtTerms.Text = dr(32)
                         End If
                         If Not dr.IsDBNull(31) Then
-                            ' The rate is rounded to 2 places here, and the margin routines parse
-                            ' it back from this text box. So margins use the rounded rate: 1.23456
-                            ' becomes 1.23. A null rate shows 1, so amounts stay unconverted.
-                            txtExchange.Text = Math.Round(CDec(dr(31)), 2)
+                            ' The rate is kept at full precision here, and the margin routines parse
+                            ' it back from this text box. A null rate shows 1, so amounts stay unconverted.
+                            txtExchange.Text = CDec(dr(31))
                         Else
                             txtExchange.Text = 1D
                         End If
@@ -182,10 +181,10 @@ Partial Public Class frmSalesInvoiceView
 
                 'for revision select all data
                 Dim rcmdReg As New SqlClient.SqlCommand("SELECT tblInvoiceDocREVDT.strPartNumber,tblInvoiceDocREVDT.strLocation,tblInvoiceDocREVDT.strPartDesc	,tblInvoiceDocREVDT.decQty	,tblInvoiceDocREVDT.strUnit	,tblInvoiceDocREVDT.decPriceEaInc	,tblInvoiceDocREVDT.decLineDiscPerc	,tblInvoiceDocREVDT.strTaxCode	,tblInvoiceDocREVDT.decLineTaxAmt	,tblInvoiceDocREVDT.decLineTotInc	,tblInvoiceDocREVDT.intType	,tblInvoiceDocREVDT.imgTaxObj, tblInvoiceDocREVDT.decLastPPUnit	,CASE WHEN tblInv.intType = 4 THEN tblInv.decStandardCost ELSE" &
-                                                    " CASE 0 WHEN 0 THEN " &
+                                                    " CASE @SQGPCalcLPP WHEN 0 THEN " &
                                                     "tblInv.decLastPPUnit WHEN 1 THEN tblInv.decStandardCost" &
                                                     " WHEN 2 THEN " &
-                                                    "CASE 0 WHEN 0 THEN" &
+                                                    "CASE @SQGPCalcInvLevel WHEN 0 THEN" &
                                                     " CASE WHEN tblInv.decLastPPUnit > ISNULL(( SELECT " &
                                                     "CASE EXT.decOnHand WHEN 0 THEN 0 ELSE EXT.decValue / EXT.decOnHand END" &
                                                     " FROM tblInvExt EXT" &
@@ -216,7 +215,7 @@ Partial Public Class frmSalesInvoiceView
                                                     " tblInv.decSumValue / tblInv.decSumOnHand END = 0" &
                                                     " THEN tblInv.decLastPPUnit ELSE ISNULL(( CASE tblInv.decSumOnHand WHEN 0 THEN 0 ELSE" &
                                                     " tblInv.decSumValue / tblInv.decSumOnHand END ), 0) END" &
-                                                    " END END ELSE tblInv.decLastPPUnit END WHEN 3 THEN CASE 0 WHEN 0 " &
+                                                    " END END ELSE tblInv.decLastPPUnit END WHEN 3 THEN CASE @SQGPCalcInvLevel WHEN 0 " &
                                                     "THEN CASE WHEN ISNULL(( SELECT CASE EXT.decOnHand WHEN 0 THEN 0 ELSE EXT.decValue / EXT.decOnHand END" &
                                                     " FROM tblInvExt EXT" &
                                                     " WHERE EXT.strPartNumber = tblInv.strPartNumber AND EXT.strLocName = tblInvoiceDocREVDT.strLocation )," &
@@ -238,7 +237,7 @@ Partial Public Class frmSalesInvoiceView
                                                     " and tblInvoiceDocREVDT.lngEntID = (Select lngEntID from tblInvoiceDocREV where strInvDocID = @SQDocNumber and intRevisionNumber = @SQRevisionNumber)" &
                                                     " ORDER BY tblInvoiceDocREVDT.intLineNo  ", cn)
                 ' GPCalc is the standard cost when tblInv.intType is 4. Otherwise the CASE
-                ' selector is the literal 0, so GPCalc is tblInv.decLastPPUnit. The INNER JOIN
+                ' selectors are the GP calc settings passed below. The INNER JOIN
                 ' drops lines whose part has no tblInv row. The lngEntID subquery limits the lines
                 ' to the selected revision, and ORDER BY intLineNo keeps the table rows in line
                 ' order.
@@ -340,7 +339,7 @@ Partial Public Class frmSalesInvoiceView
 
             If dt.Rows(marginindex).Item(0) Is Nothing = False Then
                 Dim lineGross As Decimal = 0
-                If (oTaxCodes.TaxNotSetup = False) And (dt.Rows(marginindex).Item(14) Is Nothing = False) Then
+                If (oTaxCodes.TaxNotSetup = False) And (TypeOf dt.Rows(marginindex).Item(14) Is clTaxLine) Then
                     lineGross = CType(dt.Rows(marginindex).Item(14), clTaxLine).ReturnSubTotal
                 Else
                     lineGross = dt.Rows(marginindex).Item(10)
@@ -357,10 +356,9 @@ Partial Public Class frmSalesInvoiceView
                 Dim qtyPrice As Decimal = Math.Abs(CDec(dt.Rows(marginindex).Item(3)))
                 totalValue += lineGross
 
-                ' Only TimeSheet and ItemService lines add cost. Every other line, including
-                ' ItemNonStock, adds its value with no cost. GetLineMarginPercentage also costs
-                ' ItemNonStock lines, so the total can differ from the line margins.
-                If dt.Rows(marginindex).Item(11) = PL_InvItemType.TimeSheet Or dt.Rows(marginindex).Item(11) = PL_InvItemType.ItemService Then
+                ' TimeSheet, ItemNonStock and ItemService lines add cost, as in
+                ' GetLineMarginPercentage. Every other line adds its value with no cost.
+                If dt.Rows(marginindex).Item(11) = PL_InvItemType.TimeSheet Or dt.Rows(marginindex).Item(11) = PL_InvItemType.ItemNonStock Or dt.Rows(marginindex).Item(11) = PL_InvItemType.ItemService Then
                     totalCost += decCostPrice * qtyPrice
                 End If
 
@@ -397,7 +395,7 @@ Partial Public Class frmSalesInvoiceView
             Dim lineGross As Decimal = 0
             ' With tax set up and a tax object present, the gross comes from the tax line's
             ' subtotal. Otherwise it is decLineTotInc.
-            If (oTaxCodes.TaxNotSetup = False) And (dt.Rows(Row).Item(14) Is Nothing = False) Then
+            If (oTaxCodes.TaxNotSetup = False) And (TypeOf dt.Rows(Row).Item(14) Is clTaxLine) Then
                 lineGross = CType(dt.Rows(Row).Item(14), clTaxLine).ReturnSubTotal
             Else
                 lineGross = dt.Rows(Row).Item(10)
