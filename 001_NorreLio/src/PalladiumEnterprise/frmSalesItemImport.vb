@@ -295,6 +295,8 @@ Public Class frmSalesItemImport
                 ElseIf UCase(strFile).Contains(".XLSX") Then
                     strSheetName = "E-mail sheet"
                 Else
+                    oXl.Quit()
+                    Runtime.InteropServices.Marshal.ReleaseComObject(oXl)
                     Throw New ImportArgumentException("Error. Invalid file selected.")
                 End If
 
@@ -429,7 +431,7 @@ Public Class frmSalesItemImport
                         If strSheetName = "E-mail sheet" Then
                             ' On the E-mail sheet the item list ends at the row whose first cell
                             ' is "Total".
-                            If oWb.Sheets(strSheetName).Cells(i, 1).value = "Total" Then
+                            If CStr(oWb.Sheets(strSheetName).Cells(i, 1).value) = "Total" Then
                                 Exit For
                             End If
                         End If
@@ -481,7 +483,7 @@ Public Class frmSalesItemImport
                         Dim rowIndex As Integer = intDataRow + 1
                         .Rows.Add()
                         .Item(rowIndex, 0) = dt.Rows(intDataRow).Item("Item")
-                        .Item(rowIndex, 1) = dt.Rows(intDataRow).Item("Qty")
+                        .Item(rowIndex, 1) = If(IsDBNull(dt.Rows(intDataRow).Item("Qty")), Nothing, dt.Rows(intDataRow).Item("Qty"))
                     Next
                 End If
 
