@@ -103,7 +103,7 @@ Partial Public Class frmSalesQuote
             For intCount As Integer = 1 To flxSales.Rows.Count - 1
 
                 ' One line with text in column 35 is enough; the loop stops there.
-                If CStr(flxSales(intCount, 35)).Length > 0 Then
+                If Len(CStr(flxSales(intCount, 35))) > 0 Then
                     blnAllowConvertToAP = True
                     Exit For
 
