@@ -165,7 +165,7 @@ Partial Public Class frmSalesQuote
         Dim cmdCheckSumComp As New SqlCommand("SELECT bitSumComp FROM tblInv (NOLOCK) WHERE strPartNumber=@SQPartNumber AND bitAutoBuild=1 AND bitSumComp=1", cn)
         cmdCheckSumComp.Parameters.AddWithValue("@SQPartNumber", CStr(flxSales.Item(intRowNo, 1)))
         Dim blnSumComp As Boolean = CBool(cmdCheckSumComp.ExecuteScalar)
-        If blnSumComp Then
+        If blnSumComp AndAlso CDec(flxSales.Item(intRowNo, 4)) <> 0 Then
             ' Sum-component items take their unit price from the component total, as in the dialog
             ' path.
             flxSales.Item(intRowNo, 8) = decMainLineNoTotal / CDec(flxSales.Item(intRowNo, 4))
