@@ -74,7 +74,7 @@ Partial Public Class frmSalesQuote
 
                 objSearchResults = objDAL.Documents_Search(objSearchCriteria)
 
-                ' Files are deleted one at a time. If one delete throws, the error is swallowed,
+                ' Files are deleted one at a time. If one delete throws, the error is logged,
                 ' the rest are left, and the form still closes.
                 For Each objSearch As Global.Palladium.DAL.Document In objSearchResults
                     objDAL.Documents_Delete(objSearch.lngDocumentID.Value)
@@ -82,6 +82,7 @@ Partial Public Class frmSalesQuote
             End If
 
         Catch ex As Exception
+            Global.Palladium.Controls.InteropHelper.LogError(ex)
         End Try
     End Sub
 
