@@ -33,7 +33,7 @@ Partial Public Class frmSalesQuote
         Try
             Dim i As Integer
             ' Row 0 is left in place, and a row that fails to remove is ignored.
-            For i = 1 To (frmDeliveryCost.flxDeliveryCosts.Rows.Count - 1)
+            For i = (frmDeliveryCost.flxDeliveryCosts.Rows.Count - 1) To 1 Step -1
                 Try
                     frmDeliveryCost.flxDeliveryCosts.Rows.Remove(i)
                 Catch
@@ -363,6 +363,11 @@ Partial Public Class frmSalesQuote
                 End Try
 
             End If
+
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
 
             Try
 
