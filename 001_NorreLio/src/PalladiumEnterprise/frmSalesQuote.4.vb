@@ -151,7 +151,7 @@ Partial Public Class frmSalesQuote
 
     ''' <summary>
     ''' Adds this quote's delivery-cost lines to dtDeliveryCosts without clearing it, so a second
-    ''' call duplicates rows. Any error is ignored and leaves the table partly filled.
+    ''' call duplicates rows. Any error is reported and leaves the table partly filled.
     ''' </summary>
     Private Sub FetchDeliveryCosts()
         Try
@@ -182,11 +182,12 @@ Partial Public Class frmSalesQuote
                         dr.Close()
                     End With
                 End Using
-            Catch
+            Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, Me, False)
             End Try
 
         Catch ex As Exception
-
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
