@@ -39,6 +39,7 @@ Partial Public Class frmSalesQuote
                         PopulateResultsToGrid(e.Row, e.Col, frmNewPart)
                         frmNewPart.Dispose()
                     Case Else
+                        frmNewPart.Dispose()
                         flxSales.Focus()
                         ' The cursor passes through column 2 before landing on column 1 of the
                         ' last row, and both calls are kept in this order.
@@ -58,8 +59,9 @@ Partial Public Class frmSalesQuote
                     Dim cmd2 As New SqlClient.SqlCommand("SELECT intType FROM tblInv (NOLOCK) WHERE strPartNumber = @SQPart", cn)
                     cmd2.Parameters.AddWithValue("@SQPart", CStr(flxSales.Item(e.Row, 1)))
                     ' ExecuteScalar returns Nothing when the part has no row, and CInt turns that
-                    ' into 0, so an unknown part is treated as type 4 below.
-                    oItemType = CInt(cmd2.ExecuteScalar)
+                    ' into 0. A null type is left at 0 too, so both are treated as type 4 below.
+                    Dim oTypeValue As Object = cmd2.ExecuteScalar
+                    If Not IsDBNull(oTypeValue) Then oItemType = CInt(oTypeValue)
 
                     If oItemType = 0 Then oItemType = 4                 ' Default to BuyOut if Null is Encountered on a Purchasable Item
 
@@ -408,28 +410,42 @@ Partial Public Class frmSalesQuote
             btnLoadBOM.Enabled = Not IsNothing(flxSales.Item(flxSales.Row, 1)) And PL_oCurrentUser.ARSoftBOMConfiguration = True
 
             If Not String.IsNullOrWhiteSpace(flxSales.Item(flxSales.Row, 1)) Then
-                If cn.State <> ConnectionState.Open Then cn.Open()
-                ' Only the first matching row is read. It matches either the row's location or a
-                ' row with no location.
-                Dim cmd As New SqlClient.SqlCommand("SELECT intType, bitAutoBuild, ISNULL(intGLRevenue,0), bitAutoBuildSameLoc, bitAllowAdjustKitCompOnDoc FROM fnTblInvForLocJoin() tblInv LEFT JOIN tblInvExt (NOLOCK) ON tblInv.strPartNumber = tblInvExt.strPartNumber AND tblInv.strLocName = tblInvExt.strLocName LEFT JOIN tblAccountSets (NOLOCK) ON  tblInvExt.strAcctSet = tblAccountSets.strAcctSet WHERE tblInv.strPartNumber = @SQPartNumber AND (tblInv.strLocName = @SQstrLocName OR tblInv.strLocName IS NULL)", cn)
-                cmd.Parameters.AddWithValue("@SQPartNumber", flxSales.Item(flxSales.Row, 1))
-                cmd.Parameters.AddWithValue("@SQstrLocName", flxSales.Item(flxSales.Row, 2))
-                Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader
-                    'If we don't have any resultset
-                    If Not dr.HasRows Then
-                        btnLoadBOM.Enabled = False
-                        Exit Sub
-                    End If
-                    dr.Read()
-                    ' BOM loading is allowed only for auto-build items, and only under the same
-                    ' item and user conditions as above.
-                    If dr.Item("bitAutoBuild") Then
-                        btnLoadBOM.Enabled = Not IsNothing(flxSales.Item(flxSales.Row, 1)) And PL_oCurrentUser.ARSoftBOMConfiguration = True
-                    Else
-                        btnLoadBOM.Enabled = False
-                    End If
-                    dr.Close()
-                End Using
+                ' The connection is left as it was found: it is closed again only when it was
+                ' opened here, since this event also fires while other code is using it.
+                Dim blnCnOpen As Boolean = (cn.State = ConnectionState.Open)
+                Try
+                    If Not blnCnOpen Then cn.Open()
+                    ' Only the first matching row is read. It matches either the row's location or a
+                    ' row with no location.
+                    Dim cmd As New SqlClient.SqlCommand("SELECT intType, bitAutoBuild, ISNULL(intGLRevenue,0), bitAutoBuildSameLoc, bitAllowAdjustKitCompOnDoc FROM fnTblInvForLocJoin() tblInv LEFT JOIN tblInvExt (NOLOCK) ON tblInv.strPartNumber = tblInvExt.strPartNumber AND tblInv.strLocName = tblInvExt.strLocName LEFT JOIN tblAccountSets (NOLOCK) ON  tblInvExt.strAcctSet = tblAccountSets.strAcctSet WHERE tblInv.strPartNumber = @SQPartNumber AND (tblInv.strLocName = @SQstrLocName OR tblInv.strLocName IS NULL)", cn)
+                    cmd.Parameters.AddWithValue("@SQPartNumber", flxSales.Item(flxSales.Row, 1))
+                    cmd.Parameters.AddWithValue("@SQstrLocName", flxSales.Item(flxSales.Row, 2))
+                    Using dr As SqlClient.SqlDataReader = cmd.ExecuteReader
+                        'If we don't have any resultset
+                        If Not dr.HasRows Then
+                            btnLoadBOM.Enabled = False
+                            Exit Sub
+                        End If
+                        dr.Read()
+                        ' BOM loading is allowed only for auto-build items, and only under the same
+                        ' item and user conditions as above.
+                        If dr.Item("bitAutoBuild") Then
+                            btnLoadBOM.Enabled = Not IsNothing(flxSales.Item(flxSales.Row, 1)) And PL_oCurrentUser.ARSoftBOMConfiguration = True
+                        Else
+                            btnLoadBOM.Enabled = False
+                        End If
+                        dr.Close()
+                    End Using
+                Catch ex As Exception
+                    'Show Error to the user
+                    ErrorDialog.Show(ex, Me)
+                Finally
+                    'housekeeping
+                    Try
+                        If Not blnCnOpen AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
+                    Catch
+                    End Try
+                End Try
             End If
         End If
     End Sub
