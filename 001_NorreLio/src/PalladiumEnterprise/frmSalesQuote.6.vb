@@ -207,7 +207,7 @@ Partial Public Class frmSalesQuote
 
     ''' <summary>
     ''' Resets the form for a new quote. Returns True when cleared and False when the user chooses
-    ''' to keep the current lines.
+    ''' to keep the current lines or the next quote number cannot be read.
     ''' </summary>
     Friend Function ClearForm(ByVal ForceClear As Boolean) As Boolean
 
@@ -409,6 +409,8 @@ Partial Public Class frmSalesQuote
             ' quote cannot be started without it.
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Me.Close()
+            ClearForm = False
+            Exit Function
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
