@@ -350,6 +350,7 @@ Partial Public Class frmSalesQuote
             blnDiscountLine = False
 
         Catch er As Exception
+            blnDiscountLine = False
             ErrorDialog.Show(er, Me, False)
             Exit Sub
         End Try
@@ -401,13 +402,14 @@ Partial Public Class frmSalesQuote
                         ' When converting, the included flag, part number, description, column 8
                         ' value, tax code and billing method are copied before the row is removed.
                         If Convert = True Then
-                            Dim oRow As DataRow = dtDeliveryCosts.Rows.Add()
+                            Dim oRow As DataRow = dtDeliveryCosts.NewRow()
                             oRow.Item(0) = True
                             oRow.Item(1) = flxSales(intCounter, 1)
                             oRow.Item(2) = flxSales(intCounter, 3)
                             oRow.Item(3) = flxSales(intCounter, 8)
                             oRow.Item(4) = flxSales(intCounter, 10)
                             oRow.Item(5) = flxSales(intCounter, 54)
+                            dtDeliveryCosts.Rows.Add(oRow)
                         End If
                         flxSales.Rows.Remove(intCounter)
 
