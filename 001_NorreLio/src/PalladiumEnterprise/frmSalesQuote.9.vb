@@ -216,7 +216,7 @@ Partial Public Class frmSalesQuote
                             ' This only ever sets blnTaxCodeChanged to True; it flags lines saved
                             ' without a tax object while tax codes are set up.
                             If Not oTaxCodes.TaxNotSetup And IsDBNull(drDetail("imgTaxObj")) And Not blnTaxCodeChanged Then blnTaxCodeChanged = True
-                            ' Once the Int32-to-String failure has been seen, later lines skip
+                            ' Once any deserialization failure has been seen, later lines skip
                             ' deserializing. Every row then gets its tax object rebuilt after
                             ' loading.
                             If Not blnTaxObjectDeserializeError AndAlso Not IsDBNull(drDetail("imgTaxObj")) Then
@@ -225,9 +225,12 @@ Partial Public Class frmSalesQuote
 
                                     newRow(13) = modTxFunctions.TaxObjectDeserialize(drDetail("imgTaxObj")) '13 Tax Object
                                 Catch ex As System.Runtime.Serialization.SerializationException
+                                    blnTaxObjectDeserializeError = True
                                 Catch ex As Exception
                                     Dim sMessage As String = "Object of type 'System.Int32' cannot be converted to type 'System.String'."
                                     If ex.Message.Equals(sMessage) Then
+                                        blnTaxObjectDeserializeError = True
+                                    Else
                                         blnTaxObjectDeserializeError = True
                                     End If
                                 End Try
@@ -319,9 +322,9 @@ Partial Public Class frmSalesQuote
                         End If
                     Catch ex As Exception
                         ErrorDialog.Show(ex, Me, False)
-                        ' Exit Sub still runs the outer Finally, but it skips LockDownAfterRecord,
-                        ' the row selection, delivery locations and the tax recalculation.
-                        Exit Sub
+                        ' Exit For skips the remaining rows; the Finally below still runs and the
+                        ' rest of the load continues.
+                        Exit For
                     Finally
                         Try
                             If cn.State <> ConnectionState.Closed Then cn.Close() 'Close the db
