@@ -1705,7 +1705,7 @@ Partial Class frmSalesQuote
         Me.mnuSalesProjects.Image = My.Resources.Resources.Hardhat
         Me.mnuSalesProjects.Name = "mnuSalesProjects"
         Me.mnuSalesProjects.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
-            Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
+            Or System.Windows.Forms.Keys.J), System.Windows.Forms.Keys)
         Me.mnuSalesProjects.Size = New System.Drawing.Size(283, 26)
         Me.mnuSalesProjects.Text = "Projects (Allocate / View)"
         '
