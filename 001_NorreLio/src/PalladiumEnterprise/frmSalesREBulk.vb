@@ -647,6 +647,7 @@ Public Class frmSalesREBulk
                     SalesForm.strREName = ""
                     ErrorDialog.Show(ex, Me, False)
                     SalesForm.ClearForm(True, True)
+                    lvwREEntries.Items.Remove(itmREEntry)
                     ' Exit Sub still runs both Finally blocks, so the connection is closed,
                     ' drawing resumes and blnSuspendRefresh is reset.
                     Exit Sub
@@ -691,11 +692,11 @@ Public Class frmSalesREBulk
                     Exit Sub
                 End If
 
-                ' Only the exact text "Print" prints; "Email" and "Print & Email" both take the
-                ' e-mail path.
-                If StrComp(itmREEntry.SubItems(4).Text, "Print", CompareMethod.Text) = 0 Then
+                ' "Print" only prints, "Email" only e-mails, and "Print & Email" does both.
+                If StrComp(itmREEntry.SubItems(4).Text, "Email", CompareMethod.Text) <> 0 Then
                     SalesForm.bmnuPrint.PerformClick()
-                Else
+                End If
+                If StrComp(itmREEntry.SubItems(4).Text, "Print", CompareMethod.Text) <> 0 Then
                     SalesForm.bmnuEmail.PerformClick()
                 End If
 
