@@ -129,7 +129,7 @@ Public Class frmSalesREPicker
                 Me.Close()
                 Exit Sub
             Else
-                For Each oItem As ListViewItem In lvwREEntries.Items
+                For Each oItem As ListViewItem In lvwREEntriesCopy.Items
                     ' The comparison ignores case, so "Test" and "test" are treated as the same
                     ' entry.
                     If StrComp(oItem.Text, txtName.Text, CompareMethod.Text) = 0 Then
@@ -169,8 +169,13 @@ Public Class frmSalesREPicker
 
     Private Sub txtName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtName.KeyPress
         ' Typing a name clears the list selection, so the typed text is used rather than a picked
-        ' entry.
+        ' entry. The name box keeps its text and caret so the picked name can be edited.
+        Dim intStart As Integer = txtName.SelectionStart
+        Dim intLength As Integer = txtName.SelectionLength
+        Dim strKeep As String = txtName.Text
         lvwREEntries.SelectedItems.Clear()
+        txtName.Text = strKeep
+        txtName.Select(intStart, intLength)
     End Sub
 
     Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
