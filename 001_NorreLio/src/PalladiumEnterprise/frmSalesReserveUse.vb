@@ -46,12 +46,12 @@ Public Class frmSalesReserveUse
 
                 Do While dreader.Read
 
-                    ' A NULL in any column throws on conversion here; the error is shown and only
+                    ' A NULL ID or date throws on conversion here; the error is shown and only
                     ' the rows read before it remain listed.
                     li = lvwReserved.Items.Add(CStr(dreader(0)))
                     li.SubItems.Add(Format(CDate(dreader(1)), "SHORT DATE"))
-                    li.SubItems.Add(CStr(dreader(2)))
-                    li.SubItems.Add(CStr(dreader(3)))
+                    li.SubItems.Add(dreader(2).ToString())
+                    li.SubItems.Add(dreader(3).ToString())
 
                 Loop
 
