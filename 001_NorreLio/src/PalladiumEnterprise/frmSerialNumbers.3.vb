@@ -25,6 +25,9 @@ Partial Public Class frmSerialNumbers
                             Exit For
                         End If
                     Next
+                    If iAlphaCode = 0 Then
+                        Throw New InvalidUserOperationException("Alpha Start Must Be A Single Letter (A To Z).")
+                    End If
                 End If
             Else
                 If blnDimensions Then
@@ -116,7 +119,7 @@ Partial Public Class frmSerialNumbers
                 ' gives prefix "LOT", tail width 4 and number 42, so it generates LOT0042, LOT0043
                 ' and so on.
                 For i = txtBuild.Text.Length - 1 To 0 Step -1
-                    If IsNumeric(txtBuild.Text.Substring(i)) = False Then
+                    If IsNumeric(txtBuild.Text.Substring(i)) = False OrElse txtBuild.Text.Chars(i) = "-"c Then
                         strChkNoWoZ = txtBuild.Text.Substring(0, i + 1)
                         If StrComp(strChkNoWoZ, txtBuild.Text, vbTextCompare) = 0 Then
                             Throw New InvalidUserOperationException("The Last Character Of The " & strNameConv & " Number Start Text Are Not Numeric " & _
@@ -254,6 +257,11 @@ Partial Public Class frmSerialNumbers
             'LoadExcel imports the first worksheet from the Excel workbook.
             flxImport.LoadExcel(strFilePath, FileFlags.IncludeFixedCells)
 
+            'check if the worksheet is blank
+            If flxImport.Cols.Count = 0 Then
+                Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            End If
+
             'This adds one column to the FlexGrid - the new leftmost column.
             flxImport.Cols.Insert(0)
 
@@ -265,11 +273,6 @@ Partial Public Class frmSerialNumbers
             For i = 1 To flxImport.Rows.Count - 1
                 flxImport.Item(i, 0) = i
             Next
-
-            'check if the worksheet is blank
-            If flxImport.Cols.Count = 0 Then
-                Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
-            End If
 
             'Check if spread sheet content matches the flex grid
             If StrComp("strPartNumber", flxImport.Item(0, 1), vbTextCompare) <> 0 Then
