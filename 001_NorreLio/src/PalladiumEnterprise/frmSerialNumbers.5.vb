@@ -89,7 +89,7 @@ Partial Public Class frmSerialNumbers
                                                         "FROM tblInvExtBin IBE " & _
                                                         "INNER JOIN tblInvLocBin ILB ON ILB.strLocName = IBE.strLocName AND ILB.lngId = IBE.lngBinId  " & _
                                                         "WHERE IBE.strLocName = @SQstrLocationName AND IBE.strPartNumber = @SQstrPartNumber  " & _
-                                                        "AND ILB.strBinCode= @SQBinCOde AND ILB.lngID IN (@SQstrBinIds) " & _
+                                                        "AND ILB.strBinCode= @SQBinCOde AND ILB.lngID IN (Select Cast(Value as bigint) From dbo.fnSplitStringAsTable(@SQstrBinIds,',')) " & _
                                                         "ORDER BY IBE.lngBinId, IBE.strLocName", cn)
 
                 'Add in Part Number
