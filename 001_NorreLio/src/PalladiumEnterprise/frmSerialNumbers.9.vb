@@ -79,8 +79,9 @@ Partial Public Class frmSerialNumbers
         ' No dialog is shown while importing.
         If blnImporting Then Exit Sub
 
+        Dim frmSalesDimensions As frmSalesDimensions = Nothing
         Try
-            Dim frmSalesDimensions As New frmSalesDimensions(blnAccountsPayable, True)
+            frmSalesDimensions = New frmSalesDimensions(blnAccountsPayable, True)
 
             '---------Need to Show Dimenstions --------------------
             frmSalesDimensions.strDimProCode = strDimProCode
@@ -151,6 +152,7 @@ Partial Public Class frmSerialNumbers
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
         Finally
+            If frmSalesDimensions IsNot Nothing Then frmSalesDimensions.Dispose()
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
