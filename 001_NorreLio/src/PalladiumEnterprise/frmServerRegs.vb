@@ -10,6 +10,9 @@ Public Class frmServerRegs
             oServers = New clServerSet(clServerSet.PalladiumApplication.PalladiumEnterprise)
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.Close()
+            Exit Sub
         End Try
 
         RefreshForm()
@@ -167,6 +170,7 @@ Public Class frmServerRegs
             End If
             dlg.optUserDefined.Checked = True
             dlg.txtUser.Text = client.UserName
+            dlg.txtPassword.Text = client.Password
 
             dlg.nudPort.Value = client.Port
             dlg.chkVPNMode.Checked = client.VPNMode
