@@ -12,24 +12,26 @@ Public Class frmTaxDef
     End Sub
 
     Private Sub cmdFindPurch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindPurch.Click
-        Dim fPickAccount As New frmAccountPicker(frmAccountPicker.AcctToFind.VAT, False, False, "", "", Nothing, Date.MinValue, False, "", Nothing, False)
-        ' Fields change only when the picker returns OK; cancelling keeps the earlier account and
-        ' OK state.
-        If fPickAccount.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            txtAcctNumber.Text = fPickAccount.strPickedAcctDeptString
-            txtAcctDesc.Text = fPickAccount.strPickedAccountDesc
-            GoodToGo()
-        End If
+        Using fPickAccount As New frmAccountPicker(frmAccountPicker.AcctToFind.VAT, False, False, "", "", Nothing, Date.MinValue, False, "", Nothing, False)
+            ' Fields change only when the picker returns OK; cancelling keeps the earlier account and
+            ' OK state.
+            If fPickAccount.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+                txtAcctNumber.Text = fPickAccount.strPickedAcctDeptString
+                txtAcctDesc.Text = fPickAccount.strPickedAccountDesc
+                GoodToGo()
+            End If
+        End Using
 
     End Sub
 
     Private Sub cmdFindSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFindSales.Click
-        Dim fPickAccount As New frmAccountPicker(frmAccountPicker.AcctToFind.VAT, False, False, "", "", Nothing, Date.MinValue, False, "", Nothing, False)
-        If fPickAccount.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            txtAcctNumberSales.Text = fPickAccount.strPickedAcctDeptString
-            txtAcctDescSales.Text = fPickAccount.strPickedAccountDesc
-            GoodToGo()
-        End If
+        Using fPickAccount As New frmAccountPicker(frmAccountPicker.AcctToFind.VAT, False, False, "", "", Nothing, Date.MinValue, False, "", Nothing, False)
+            If fPickAccount.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+                txtAcctNumberSales.Text = fPickAccount.strPickedAcctDeptString
+                txtAcctDescSales.Text = fPickAccount.strPickedAccountDesc
+                GoodToGo()
+            End If
+        End Using
 
     End Sub
 
