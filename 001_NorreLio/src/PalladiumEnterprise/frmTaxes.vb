@@ -134,8 +134,7 @@ Public Class frmTaxes
 
         'Restore position.
         Try
-            If iDef = -1 Then Exit Try
-            If lvwDefinition.Items.Count = 0 Then Exit Try
+            If iDef <> -1 AndAlso lvwDefinition.Items.Count > 0 Then
             ' If rows were removed, the saved index is clamped to the last row. For example, a
             ' saved index of 5 with 4 rows selects index 3.
             If iDef > lvwDefinition.Items.Count - 1 Then iDef = lvwDefinition.Items.Count - 1
@@ -144,6 +143,7 @@ Public Class frmTaxes
             ' of the view rather than at the bottom.
             lvwDefinition.EnsureVisible(lvwDefinition.Items.Count - 1)
             lvwDefinition.EnsureVisible(iDef)
+            End If
 
             If iCode = -1 Then Exit Try
             If lvwCodes.Items.Count = 0 Then Exit Try
