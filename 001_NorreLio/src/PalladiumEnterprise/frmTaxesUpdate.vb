@@ -326,7 +326,7 @@ Public Class frmTaxesUpdate
             gbModule.Enabled = True
             gbTaxCodes.Enabled = True
             gbDocuments.Enabled = True
-            OK_Button.Enabled = True
+            GoodToGo()
             Cancel_Button.Enabled = True
             Exit Sub
         Finally
