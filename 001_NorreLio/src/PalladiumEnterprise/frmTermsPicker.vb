@@ -41,9 +41,10 @@ Public Class frmTermsPicker
             End Using
 
         Catch ex As Exception
-            ' Only the visible list is cleared on failure, so the copy may keep the rows read
-            ' before the error.
+            ' Both the visible list and the copy are cleared on failure, so no unconfirmed rows
+            ' remain.
             lvwTerms.Items.Clear()
+            lvwTermsCopy.Items.Clear()
             ErrorDialog.Show(ex, Me, False)
         Finally
             lvwTerms.EndUpdate()
