@@ -10,6 +10,7 @@ Namespace NorreLio.PalladiumEnterprise
 Public Class frmTradeDiscountMatrix
 #Region "Form Defaults"
     Friend TransactionType As MatrixType
+    Private mbSaveFailed As Boolean = False
     ''' <summary>
     ''' Set once by the constructor. It decides whether a cancelled dialog deletes its header row,
     ''' and which name RefreshMain lists periods for.
@@ -87,6 +88,7 @@ Public Class frmTradeDiscountMatrix
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         'Save Data
         SaveMatrixTypes()
+        If mbSaveFailed Then Exit Sub
 
         'Change Dialog Result
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -163,6 +165,7 @@ Public Class frmTradeDiscountMatrix
                 'First Check That The Start Date Doesn't Overlap Again The Other Dates
                 If dtpStart.Value >= CDate(flxMatrixType(i, 1)) And dtpStart.Value <= CDate(flxMatrixType(i, 2)) Then MessageBox.Show("Start Date Falls Within The Dates For Row (" & i & ")" & vbNewLine & "Start: " & CDate(flxMatrixType(i, 1)).ToString("yyyy-MM-dd") & vbNewLine & "Finish: " & CDate(flxMatrixType(i, 2)).ToString("yyyy-MM-dd"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
                 If dtpEnd.Value >= CDate(flxMatrixType(i, 1)) And dtpEnd.Value <= CDate(flxMatrixType(i, 2)) Then MessageBox.Show("Finish Date Overlaps Within The Dates For Row (" & i & ")" & vbNewLine & "Start: " & CDate(flxMatrixType(i, 1)).ToString("yyyy-MM-dd") & vbNewLine & "Finish: " & CDate(flxMatrixType(i, 2)).ToString("yyyy-MM-dd"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
+                If dtpStart.Value <= CDate(flxMatrixType(i, 1)) And dtpEnd.Value >= CDate(flxMatrixType(i, 2)) Then MessageBox.Show("Dates Overlap The Dates For Row (" & i & ")" & vbNewLine & "Start: " & CDate(flxMatrixType(i, 1)).ToString("yyyy-MM-dd") & vbNewLine & "Finish: " & CDate(flxMatrixType(i, 2)).ToString("yyyy-MM-dd"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
             Next
             'Check For Empty Rows
             For i As Integer = flxMatrix.Rows.Count - 1 To 1 Step -1
@@ -317,6 +320,13 @@ Public Class frmTradeDiscountMatrix
                     flxMatrixIncluded.Cols.Fixed = 2
                     flxMatrixIncluded.Tree.Show(1)
                 Case 1 'Items
+                    flxMatrixIncluded.Cols("Select").Move(0)
+                    flxMatrixIncluded.Cols("Number").Move(1)
+                    flxMatrixIncluded.Cols("Description").Move(2)
+                    flxMatrixIncluded.Cols("Type").Move(3)
+                    flxMatrixIncluded.Cols("Category").Move(4)
+                    flxMatrixIncluded.Subtotal(AggregateEnum.Clear)
+                    flxMatrixIncluded.Cols.Fixed = 0
             End Select
 
             flxMatrixIncluded.Redraw = True
@@ -684,6 +694,8 @@ Public Class frmTradeDiscountMatrix
 
     Private Sub SaveMatrixTypes()
         Dim cmTran As SqlTransaction = Nothing
+        Dim lbHeadInserted As Boolean = False
+        mbSaveFailed = False
         ' Pending cell edits are committed first, or the value being typed would not be read.
         flxMatrix.FinishEditing()
         flxMatrixIncluded.FinishEditing()
@@ -706,6 +718,7 @@ Public Class frmTradeDiscountMatrix
                 cm.Parameters.AddWithValue("@SQbitInactive", chkInactive.Checked)
                 cm.Parameters.AddWithValue("@SQbitApplyDisc", optInclItemsOnly.Checked)
                 cm.ExecuteNonQuery()
+                lbHeadInserted = True
                 txtName.Tag = txtName.Text
                 txtDescription.Tag = txtDescription.Text
                 chkInactive.Tag = chkInactive.Checked
@@ -887,6 +900,8 @@ Public Class frmTradeDiscountMatrix
                 If cmTran IsNot Nothing Then cmTran.Rollback()
             Catch
             End Try
+            If lbHeadInserted Then txtName.Tag = ""
+            mbSaveFailed = True
             ErrorDialog.Show(ex, Me, False)
             ' On failure the method returns before tsDetails.Tag is cleared, so the dialog stays
             ' in its editing state with the user's entries.
