@@ -54,7 +54,7 @@ Public Class frmTradeDiscountMatrixs
                     With frmEditTradeDiscountMatrix
                         .txtName.Text = dr(0)
                         .txtDescription.Text = dr(1)
-                        .chkInactiveType.Checked = dr(2)
+                        .chkInactive.Checked = dr(2)
                         .optAllItems.Checked = Not CBool(dr(3))
                         .optInclItemsOnly.Checked = dr(3)
                     End With
@@ -131,6 +131,14 @@ Public Class frmTradeDiscountMatrixs
             Else
                 strNewMatrix = "<<COPY" & (intNoOfCopies + 1) & ">>"
             End If
+            ' If that name is already taken, the number goes up until a free name is found.
+            Do
+                Dim cmdExists As New SqlCommand("SELECT COUNT(strMatrixType) FROM tblTradeDiscMatrix WHERE strMatrixType = @SQstrMatrixTypeCopy", cn, trn)
+                cmdExists.Parameters.AddWithValue("@SQstrMatrixTypeCopy", strNewMatrix)
+                If CInt(cmdExists.ExecuteScalar()) = 0 Then Exit Do
+                intNoOfCopies += 1
+                strNewMatrix = "<<COPY" & (intNoOfCopies + 1) & ">>"
+            Loop
 
             ' The values are positional, so this depends on the column order of
             ' tblTradeDiscMatrix: name, description, inactive flag, apply flag, then a date. The
