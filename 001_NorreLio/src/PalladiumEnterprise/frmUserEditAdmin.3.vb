@@ -124,7 +124,7 @@ Partial Public Class frmUserEditAdmin
         ' An empty confirmation skips the check, and GoodToGo then keeps OK disabled anyway.
         If Me.txtPassAgain.Text.Length <> 0 Then
             Try
-                If StrComp(Me.txtPassword.Text, Me.txtPassAgain.Text, CompareMethod.Text) <> 0 Then
+                If StrComp(Me.txtPassword.Text, Me.txtPassAgain.Text) <> 0 Then
                     ' Thrown and caught locally, so the mismatch goes through ErrorDialog. The
                     ' confirmation is then cleared and focused for re-entry.
                     Throw New Palladium.Common.Settings.InvalidUserOperationException("Passwords do not Match.")
@@ -295,12 +295,14 @@ Partial Public Class frmUserEditAdmin
                     If lvwMyListView.Items(intItemIndex).IndentCount = 1 And lvwMyListView.Items(intItemIndex).Checked = True Then
                         intIncludeChildren = intIncludeChildren + 1
                     End If
-                    ' This reduces to a header with at least one checked child, so here a header
-                    ' is only ever set to checked. For example, with a header at 3 and children at
-                    ' 4 to 6, unchecking 5 while 4 is checked gives a count of 1, and the header
-                    ' stays checked.
-                    If lvwMyListView.Items(intItemIndex).IndentCount = 0 AndAlso Not (intIncludeChildren = 0 And lvwMyListView.Items(intItemIndex).IndentCount = 0) Then
-                        lvwMyListView.Items(intItemIndex).Checked = CBool(intIncludeChildren > 0)
+                    ' The walk stops at the group's own header, which is only ever set to checked,
+                    ' and only when at least one child is checked. For example, with a header at 3
+                    ' and children at 4 to 6, unchecking 5 while 4 is checked gives a count of 1,
+                    ' and the header stays checked.
+                    If lvwMyListView.Items(intItemIndex).IndentCount = 0 Then
+                        If intIncludeChildren > 0 Then
+                            lvwMyListView.Items(intItemIndex).Checked = True
+                        End If
                         blnFinished = True
                     End If
                 Loop
