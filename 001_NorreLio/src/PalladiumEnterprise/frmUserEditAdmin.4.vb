@@ -92,16 +92,17 @@ Partial Public Class frmUserEditAdmin
 
                 'Check Parents
                 Dim blnStop_1 As Boolean = False
+                intChildrenCheckedCount = CountCheckedReportsBelow(e.Index)
                 'check branch entry for Modules
                 Do While blnStop_1 = False
                     ' Walks up from the first row after this item's children, passing over the
-                    ' clicked row, whose Checked is still the old value. The count only grows when
-                    ' checking, so ticking a level 1 item ticks its branch and unticking it
-                    ' unticks the branch.
+                    ' clicked row, whose Checked is still the old value and is not counted. Ticked
+                    ' rows below were counted first, so the branch stays ticked while any item
+                    ' in it is ticked.
                     intCurrent = intCurrent - 1
                     If Me.lvwReports.Items.Item(intCurrent).IndentCount = 1 And _
                         (Me.lvwReports.Items.Item(intCurrent).Checked Or e.NewValue = CheckState.Checked) Then
-                        If e.NewValue = CheckState.Checked Then
+                        If e.NewValue = CheckState.Checked Or intCurrent <> e.Index Then
                             intChildrenCheckedCount = intChildrenCheckedCount + 1
                         End If
                     End If
@@ -150,8 +151,8 @@ Partial Public Class frmUserEditAdmin
                 End If
 
                 ' The first level 1 row above is this child's parent and is set from its siblings
-                ' only. The count keeps growing with checked level 2 rows further up, so the
-                ' branch is set from all of them.
+                ' only. The count keeps growing with checked level 2 rows further up and ticked
+                ' rows below, so the branch is set from all of them.
                 Dim blnStop_1 As Boolean = False
                 Dim blnStop_2 As Boolean = False
                 intCurrent = e.Index
@@ -168,6 +169,7 @@ Partial Public Class frmUserEditAdmin
                         Else
                             Me.lvwReports.Items(intCurrent).Checked = False
                         End If
+                        intChildrenCheckedCount = intChildrenCheckedCount + CountCheckedReportsBelow(e.Index)
                         blnStop_2 = True
                     End If
                     If Me.lvwReports.Items.Item(intCurrent).IndentCount = 0 Then
@@ -188,6 +190,16 @@ Partial Public Class frmUserEditAdmin
             Me.blnFirstReportsCheck = False
         End Try
     End Sub
+
+    Private Function CountCheckedReportsBelow(ByVal intIndex As Integer) As Integer
+        Dim intCount As Integer = 0
+        Dim intRow As Integer = intIndex + 1
+        Do While intRow < Me.lvwReports.Items.Count AndAlso Me.lvwReports.Items.Item(intRow).IndentCount > 0
+            If Me.lvwReports.Items.Item(intRow).Checked Then intCount = intCount + 1
+            intRow = intRow + 1
+        Loop
+        Return intCount
+    End Function
 
     Private Sub lvwReports_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvwReports.ItemChecked
         'set checked reports item image
