@@ -32,10 +32,10 @@ Partial Public Class frmUserMgr
                     If objGLSegmentFormatSetup.intSeg1Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg1Length > 0 Then
                             ' Each segment goes in at its own number, so segment 1 sits at
-                            ' position 1, segment 2 at position 2, and so on. Items.Insert throws
-                            ' when the position is past the current item count, and the Catch
-                            ' below reports that.
-                            myForm.cboGLSecuritySegment.Items.Insert(1, objGLSegmentFormatSetup.strSeg1Name)
+                            ' position 1, segment 2 at position 2, and so on. When that position
+                            ' is past the current item count, the segment is added at the end
+                            ' instead.
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(1, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg1Name)
                         End If
                     End If
                 End If
@@ -43,7 +43,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg2Name) Then
                     If objGLSegmentFormatSetup.intSeg2Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg2Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(2, objGLSegmentFormatSetup.strSeg2Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(2, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg2Name)
                         End If
                     End If
                 End If
@@ -51,7 +51,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg3Name) Then
                     If objGLSegmentFormatSetup.intSeg3Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg3Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(3, objGLSegmentFormatSetup.strSeg3Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(3, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg3Name)
                         End If
                     End If
                 End If
@@ -59,7 +59,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg4Name) Then
                     If objGLSegmentFormatSetup.intSeg4Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg4Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(4, objGLSegmentFormatSetup.strSeg4Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(4, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg4Name)
                         End If
                     End If
                 End If
@@ -67,7 +67,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg5Name) Then
                     If objGLSegmentFormatSetup.intSeg5Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg5Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(5, objGLSegmentFormatSetup.strSeg5Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(5, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg5Name)
                         End If
                     End If
                 End If
@@ -75,7 +75,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg6Name) Then
                     If objGLSegmentFormatSetup.intSeg6Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg6Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(6, objGLSegmentFormatSetup.strSeg6Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(6, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg6Name)
                         End If
                     End If
                 End If
@@ -83,7 +83,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg7Name) Then
                     If objGLSegmentFormatSetup.intSeg7Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg7Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(7, objGLSegmentFormatSetup.strSeg7Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(7, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg7Name)
                         End If
                     End If
                 End If
@@ -91,7 +91,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg8Name) Then
                     If objGLSegmentFormatSetup.intSeg8Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg8Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(8, objGLSegmentFormatSetup.strSeg8Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(8, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg8Name)
                         End If
                     End If
                 End If
@@ -99,7 +99,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg9Name) Then
                     If objGLSegmentFormatSetup.intSeg9Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg9Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(9, objGLSegmentFormatSetup.strSeg9Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(9, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg9Name)
                         End If
                     End If
                 End If
@@ -107,7 +107,7 @@ Partial Public Class frmUserMgr
                 If Not String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg10Name) Then
                     If objGLSegmentFormatSetup.intSeg10Format >= 0 Then
                         If objGLSegmentFormatSetup.intSeg10Length > 0 Then
-                            myForm.cboGLSecuritySegment.Items.Insert(10, objGLSegmentFormatSetup.strSeg10Name)
+                            myForm.cboGLSecuritySegment.Items.Insert(Math.Min(10, myForm.cboGLSecuritySegment.Items.Count), objGLSegmentFormatSetup.strSeg10Name)
                         End If
                     End If
                 End If
