@@ -82,7 +82,7 @@ Partial Public Class frmUserMgr
                 Dim oCMD1 As New SqlCommand("SELECT tblCubes.strCubeName, tblCubes.bitCustomCube, " & _
                                             "ISNULL(tblUsersCubeViews.blnIsAvailable, 0) [blnIsAvailable] " & _
                                             "FROM tblCubes " & _
-                                                "INNER JOIN tblUsersCubeViews " & _
+                                                "LEFT JOIN tblUsersCubeViews " & _
                                                     "ON tblUsersCubeViews.strCubeName = tblCubes.strCubeName " & _
                                                     "AND tblUsersCubeViews.strUserName = @SQstrUserName " & _
                                             "WHERE tblCubes.strViewName = @SQstrViewName " & _
