@@ -211,9 +211,8 @@ Partial Public Class frmUserMgr
             Using rs As SqlDataReader = comm2.ExecuteReader
                 While rs.Read
                     ' Item text is the department number, a space, then the description. Later
-                    ' code reads the number back with CInt of the first four characters. For
-                    ' example, "1001 Admin" gives 1001 and "120 Sales" gives "120 ", which is 120.
-                    ' The first four characters must therefore convert as a number.
+                    ' code reads the number back with CInt of the text up to the first space. For
+                    ' example, "1001 Admin" gives 1001 and "12 Sales" gives 12.
                     dlgNew.cboARDefDept.Items.Add(CStr(rs(0)) & " " & CStr(rs(1)))
                     dlgNew.cboAPDefDept.Items.Add(CStr(rs(0)) & " " & CStr(rs(1)))
                 End While
@@ -269,7 +268,7 @@ Partial Public Class frmUserMgr
                     For intARDefDeptIndex As Integer = 1 To .cboARDefDept.Items.Count - 1
                         ' Index 0 is "- None -" and is skipped. There is no early exit, so the
                         ' last matching department wins.
-                        If CInt(Mid(.cboARDefDept.Items(intARDefDeptIndex), 1, 4)) = CInt(objUser.ARDefaultDepartment) Then
+                        If CInt(Split(CStr(.cboARDefDept.Items(intARDefDeptIndex)), " ")(0)) = CInt(objUser.ARDefaultDepartment) Then
                             .cboARDefDept.SelectedIndex = intARDefDeptIndex
                         End If
                     Next
@@ -279,7 +278,7 @@ Partial Public Class frmUserMgr
                     .cboAPDefDept.SelectedIndex = 0
                 Else
                     For intAPDefDeptIndex As Integer = 1 To .cboAPDefDept.Items.Count - 1
-                        If CInt(Mid(.cboAPDefDept.Items(intAPDefDeptIndex), 1, 4)) = CInt(objUser.APDefaultDepartment) Then
+                        If CInt(Split(CStr(.cboAPDefDept.Items(intAPDefDeptIndex)), " ")(0)) = CInt(objUser.APDefaultDepartment) Then
                             .cboAPDefDept.SelectedIndex = intAPDefDeptIndex
                         End If
                     Next
@@ -554,15 +553,15 @@ CheckID:
                 If .cboARDefDept.SelectedIndex = 0 Then
                     objNewUser.ARDefaultDepartment = ""
                 Else
-                    ' This uses the same four-character parse as the load. With "1001 Admin"
+                    ' This uses the same parse as the load. With "1001 Admin"
                     ' selected, the stored department is 1001.
-                    objNewUser.ARDefaultDepartment = CInt(Mid(.cboARDefDept.Text, 1, 4))
+                    objNewUser.ARDefaultDepartment = CInt(Split(.cboARDefDept.Text, " ")(0))
                 End If
                 'ap invoice default department
                 If .cboAPDefDept.SelectedIndex = 0 Then
                     objNewUser.APDefaultDepartment = ""
                 Else
-                    objNewUser.APDefaultDepartment = CInt(Mid(.cboAPDefDept.Text, 1, 4))
+                    objNewUser.APDefaultDepartment = CInt(Split(.cboAPDefDept.Text, " ")(0))
                 End If
 
                 SetorGetUserAccessRights(True, objNewUser, dlgNew)
