@@ -65,7 +65,7 @@ Partial Class frmVendor
         Dim MandatoryResult As DialogResult = System.Windows.Forms.DialogResult.OK
         ' A form closed with DialogResult Cancel bypasses the mandatory prompt entirely.
         If mandatoryFieldsNotCompleted.Count > 0 And Not Me.DialogResult = System.Windows.Forms.DialogResult.Cancel Then
-            Dim _mandatoryFields As New frmMandatoryFields(mandatoryFieldsNotCompleted)
+            Using _mandatoryFields As New frmMandatoryFields(mandatoryFieldsNotCompleted)
             MandatoryResult = _mandatoryFields.ShowDialog
 
             ' The close is blocked while any field is still outstanding or the prompt was
@@ -81,6 +81,7 @@ Partial Class frmVendor
                     foundControls(0).Text = itm.ControlValue
                 Next
             End If
+            End Using
         End If
     End Sub
 
