@@ -345,8 +345,8 @@ Partial Public Class frmVendor
 
                     Else
                         ' check if string sub string is an integer
-                        If IsNumeric(CStr(SQLdrAn(0)).Substring(0, intVendNameSeg1Count)) Then _
-                            intCount = CInt(CStr(SQLdrAn(0)).Substring(0, intVendNameSeg1Count)) + 1
+                        If IsNumeric(CStr(SQLdrAn(0)).Substring(0, intVendNameSeg2Count)) Then _
+                            intCount = CInt(CStr(SQLdrAn(0)).Substring(0, intVendNameSeg2Count)) + 1
                     End If
                 End While
                 SQLdrAn.Close()
