@@ -292,6 +292,10 @@ Partial Public Class frmVendor
                     lblEComPwdReq.Visible = False
                 End If
             Else
+                lblEComERPSystemReq.Visible = False
+                lblEComERPUrlReq.Visible = False
+                lblEComERPAccountNoReq.Visible = False
+                lblEComERPPasswordReq.Visible = False
                 lblEComNameReq.Visible = False
                 lblEComPwdReq.Visible = False
             End If
@@ -382,6 +386,7 @@ Partial Public Class frmVendor
             ErrorDialog.Show(ex, Me, False)
             ' The Finally block still closes the connection before this exit, and the picker is
             ' never shown.
+            frmtaxcode.Dispose()
             Exit Sub
         Finally
             Try
@@ -397,6 +402,7 @@ Partial Public Class frmVendor
             ' is read without a count check.
             lstExempt.Items.Add(frmtaxcode.lvwTaxDef.SelectedItems(0).Text)
         End If
+        frmtaxcode.Dispose()
     End Sub
 
     Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
