@@ -50,8 +50,8 @@ Partial Public Class frmVendor
             ResourceFile = ""
             duplicatedCustomerXML = False
 
-            ResourceFile = txtURLPrefix.Text + txtURLAddress.Text + "/AM_Get_Customer.Am?key=" + txtCustomerPassword.Text + _
-                            "&AmUser=" + txtERPAccountNo.Text + "&AmPw=" + txtERPPassword.Text
+            ResourceFile = txtURLPrefix.Text + txtURLAddress.Text + "/AM_Get_Customer.Am?key=" + System.Uri.EscapeDataString(txtCustomerPassword.Text) + _
+                            "&AmUser=" + System.Uri.EscapeDataString(txtERPAccountNo.Text) + "&AmPw=" + System.Uri.EscapeDataString(txtERPPassword.Text)
             Do
 130:            Dim wc As New System.Net.WebClient
                 fromStream = wc.OpenRead(ResourceFile)
@@ -191,6 +191,10 @@ Partial Public Class frmVendor
                         Return Nothing
                     Else
                         duplicatedCustomerXML = True
+                        If MyXMLReader IsNot Nothing Then MyXMLReader.Close()
+                        StreamReader.Close()
+                        fromStream.Close()
+                        wc.Dispose()
                     End If
                 End Try
             Loop
@@ -209,6 +213,9 @@ Partial Public Class frmVendor
             ErrorDialog.Show(ex, Me)
             Return Nothing
         Finally
+            If MyXMLReader IsNot Nothing Then MyXMLReader.Close()
+            If StreamReader IsNot Nothing Then StreamReader.Close()
+            If fromStream IsNot Nothing Then fromStream.Close()
             frmProgressDialog.Close()
         End Try
 
