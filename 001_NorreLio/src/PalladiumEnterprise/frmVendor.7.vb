@@ -49,7 +49,7 @@ Partial Public Class frmVendor
             cmdSQLCommand = New SqlCommand("SELECT c.strName, j.strJobTitle, c.strEmail, c.strTel, c.strFax, c.strCell, " & _
                                            "c.strStreet1, c.strStreet2, c.strCity, c.strProvince, c.strPostal,  " & _
                                            "c.strNotes, c.strFacebook, c.strLinkedIn, c.strSkype, c.imgPicture " & _
-                                           "FROM tblVendorContacts AS c INNER JOIN tblJobTitles AS j ON c.intJobTitle = j.lngID " & _
+                                           "FROM tblVendorContacts AS c LEFT JOIN tblJobTitles AS j ON c.intJobTitle = j.lngID " & _
                                            "WHERE c.lngID = @SQintContactId", cn)
             cmdSQLCommand.Parameters.AddWithValue("@SQintContactId", lngContactId)
 
@@ -64,7 +64,7 @@ Partial Public Class frmVendor
                     ' The text columns must not be null here. A DBNull throws and ends the load
                     ' through the Catch.
                     .txtName.Text = drSQLReader.Item(0)
-                    .ddlJobTitle.Text = drSQLReader.Item(1)
+                    .ddlJobTitle.Text = drSQLReader.Item(1).ToString
                     .txtEmail.Text = drSQLReader.Item(2)
                     .txtPhone.Text = drSQLReader.Item(3)
                     .txtFax.Text = drSQLReader.Item(4)
@@ -335,7 +335,7 @@ Partial Public Class frmVendor
     End Sub
 
     Private Sub chkSyncItemBOM_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkSyncItemBOM.CheckedChanged
-        chkItemBOM.Enabled = chkSyncItemBOM.Checked : chkItemMasterFile.Checked = False : chkItemBOM.Checked = False
+        chkItemBOM.Enabled = chkSyncItemBOM.Checked : chkItemBOM.Checked = False
     End Sub
 
     Private Sub chkSyncItemPrices_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkSyncItemPrices.CheckedChanged
@@ -502,6 +502,9 @@ Partial Public Class frmVendor
                     SqlCmd.Parameters.AddWithValue("@SQlngID", lngID)
                     SqlCmd.ExecuteNonQuery()
                 End If
+
+                ' The row leaves the grid only once the database delete succeeded.
+                flxItemVendors.Rows.Remove(flxItemVendors.Row)
             Catch ex As Exception
                 'Display the error message
                 ErrorDialog.Show(ex, Me, False)
@@ -514,10 +517,6 @@ Partial Public Class frmVendor
                 Catch
                     'Do nothing...
                 End Try
-
-                ' This sits in Finally, so the row leaves the grid whether or not the database
-                ' delete succeeded.
-                flxItemVendors.Rows.Remove(flxItemVendors.Row)
             End Try
 
         End If

@@ -193,6 +193,7 @@ Namespace Forms
                                     card.chkSyncCust.Checked = True
                                     card.chkSyncPO.Checked = True
                                     card.tcECom.SelectedTab = card.tpSynchronize
+                                    card.chkItemMasterFile.Checked = False
                                     card.chkItemPricing.Checked = False
                                     card.chkItemBOM.Checked = True
                                     card.chkLinkedCustomers.Checked = True
