@@ -269,13 +269,13 @@ Namespace NorreLio.PalladiumEnterprise
 
         Public Sub RefreshCompanies(sqlConn As SqlConnection)
             Try
-                Dim dbOpts As New clDBOpts(cn, clDBOpts.PalladiumApplication.PalladiumGeneralLedger)
+                Dim dbOpts As New clDBOpts(sqlConn, clDBOpts.PalladiumApplication.PalladiumGeneralLedger)
                 Dim tbl As New DataTable
                 Dim distCmd As SqlCommand
 
                 ' Lists only databases that are online (state 0), not in standby and not
                 ' read-only.
-                distCmd = New SqlCommand("SELECT sys.databases.name,user_access from sys.databases WHERE is_in_standby = 0 AND sys.databases.state = 0 AND is_read_only = 0", cn)
+                distCmd = New SqlCommand("SELECT sys.databases.name,user_access from sys.databases WHERE is_in_standby = 0 AND sys.databases.state = 0 AND is_read_only = 0", sqlConn)
                 Dim dbData As SqlDataAdapter
 
                 dbData = New SqlDataAdapter(distCmd)
