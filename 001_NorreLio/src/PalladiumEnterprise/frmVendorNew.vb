@@ -25,9 +25,10 @@ Partial Public Class frmVendor
                 ' Starts False so the first download is parsed as XML straight away. Only the
                 ' inner Catch sets it to True.
                 Dim FirstTime As Boolean = False
+                Dim exParse As Exception = Nothing
                 ' The service key comes from txtCustomerPassword and the account number and
                 ' password from the ERP boxes. All three are sent as query-string parameters.
-                strURL = txtURLPrefix.Text & txtURLAddress.Text & "/AM_GET_SHIPMENTS.Am?key=" & txtCustomerPassword.Text & "&AmUser=" & txtERPAccountNo.Text & "&AmPw=" & txtERPPassword.Text
+                strURL = txtURLPrefix.Text & txtURLAddress.Text & "/AM_GET_SHIPMENTS.Am?key=" & Uri.EscapeDataString(txtCustomerPassword.Text) & "&AmUser=" & Uri.EscapeDataString(txtERPAccountNo.Text) & "&AmPw=" & Uri.EscapeDataString(txtERPPassword.Text)
 140:            Dim WRFPP As WebClient = New WebClient
                 ' Errors from OpenRead come up as a WebException (bad address, no connection, HTTP
                 ' error status). This call is outside the inner Try, so such errors go to the
@@ -41,13 +42,16 @@ Partial Public Class frmVendor
 
                 ' True only on the retry that follows a failed first parse. Every branch of this
                 ' Select throws, so the retry never loads rows. Codes "-1" to "-7" get their own
-                ' message and any other first line reports "Unsuccessful".
+                ' message and any other first line reports the error from the first parse.
                 If FirstTime = True Then
                     ' Compares only the first two characters of the first line of the new
                     ' response; a first line of "-3" reports the password message. These throws
                     ' sit outside the inner Try, so the outer Catch shows them and returns
                     ' Nothing.
-                    Select Case Mid(xmlFile.ReadLine, 1, 2)
+                    Dim strFirstLine As String = xmlFile.ReadLine
+                    xmlFile.Close()
+                    WRFPP.Dispose()
+                    Select Case Mid(strFirstLine, 1, 2)
                         Case "-1" : Throw New Palladium.Common.Settings.InvalidUserOperationException("Invalid Palladium Key")
                         Case "-2" : Throw New Palladium.Common.Settings.InvalidUserOperationException("Invalid ERP Account Number")
                         Case "-3" : Throw New Palladium.Common.Settings.InvalidUserOperationException("Invalid ERP Account Password")
@@ -55,7 +59,7 @@ Partial Public Class frmVendor
                         Case "-5" : Throw New Palladium.Common.Settings.InvalidUserOperationException("No Such ERP Account Number on Accountmate")
                         Case "-6" : Throw New Palladium.Common.Settings.InvalidUserOperationException("Authentication Failure (Key Not Registered)")
                         Case "-7" : Throw New Palladium.Common.Settings.InvalidUserOperationException("No Record Found")
-                        Case Else : Throw New Palladium.Common.Settings.InvalidUserOperationException("Unsuccessful")
+                        Case Else : Throw exParse
                     End Select
                 End If
                 xmlReader = New XmlTextReader(xmlFile)
@@ -186,7 +190,9 @@ Partial Public Class frmVendor
                 Dim m_intLineNo2 As Integer = Nothing
                 Dim m_Qty As Decimal = Nothing
 
+                Dim ciOriginal As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
                 Try
+                    System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
                     ' Text is routed by two pieces of state: the section flag set by the last
                     ' section tag, and the name of the most recently opened element. Names such as
                     ' strordpdocid, intlineno, strcurrency and bitisforeign occur in more than one
@@ -213,7 +219,7 @@ Partial Public Class frmVendor
                                     Select Case elementName
                                         Case "strordpdocid" : m_strORDPDocID = xmlReader.Value
                                         ' These assignments convert the string implicitly using
-                                        ' the current culture. Text that does not fit the target
+                                        ' the invariant culture. Text that does not fit the target
                                         ' type throws into the inner Catch and starts the retry.
                                         ' Booleans accept "True"/"False" or numeric text, where 0
                                         ' means False.
@@ -594,16 +600,21 @@ Partial Public Class frmVendor
                     ' Every exception raised while reading or converting the XML ends up here,
                     ' including malformed markup and field text that will not convert. The first
                     ' failure arms the single retry.
+                    xmlFile.Close()
+                    WRFPP.Dispose()
                     If FirstTime = True Then
                         ErrorDialog.Show(ex, Me, False)
                         Return Nothing
                     Else
                         FirstTime = True
+                        exParse = ex
                     End If
                     ' Jumps back to the label on the WebClient line, so a failed parse downloads
                     ' the whole response again. FirstTime is now True, so that second download
                     ' goes through the error-code check instead of the XML reader.
                     GoTo 140
+                Finally
+                    System.Threading.Thread.CurrentThread.CurrentCulture = ciOriginal
                 End Try
 
                 ' Reached only after the whole response has been read without an exception.
