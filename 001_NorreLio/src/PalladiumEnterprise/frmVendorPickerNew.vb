@@ -422,9 +422,10 @@ Public Class frmVendorPickerNew
                 dt_Vendor = InteropHelper.dtBalVendors
             End If
         Catch ex As Exception
+            exFetch = ex
             Try
-                ' Errors on the fetch thread are appended to ErrorLog.log in the user's
-                ' application data instead of being shown. A failure to write the log is ignored.
+                ' Errors on the fetch thread are kept for RefreshForm to show and are also appended
+                ' to ErrorLog.log in the user's application data. A failure to write the log is ignored.
                 Dim strErr As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\\Palladium\\ErrorLog.log"
                 File.AppendAllText(strErr, DateTime.Now.ToString & " : " & ex.Message & " " & ex.StackTrace & " " & Environment.NewLine)
             Catch exi As Exception
@@ -494,12 +495,12 @@ Public Class frmVendorPickerNew
             End If
             params.Add(New SqlParameter("@lstGridAccount", SqlDbType.NVarChar) With {.Value = str})
         End If
-        ' dteRevaluationDate is a String. A value whose string form is "00:00:00" is taken to mean
-        ' no revaluation date, so neither this parameter nor the by-date procedure is used.
-        If dteRevaluationDate <> "00:00:00" Then
-            ' The time part is forced to 23:58:59, so the procedure receives the end of the chosen
+        ' dteRevaluationDate is a String. "00:00:00" or the string form of the default date is
+        ' taken to mean no revaluation date, so neither this parameter nor the by-date procedure is used.
+        If dteRevaluationDate <> "00:00:00" AndAlso dteRevaluationDate <> CStr(#12:00:00 AM#) Then
+            ' The time part is forced to 23:59:59.997, so the procedure receives the end of the chosen
             ' day rather than its midnight start.
-            params.Add(New SqlParameter("@dteRevaluationDate", SqlDbType.DateTime) With {.Value = Convert.ToDateTime(dteRevaluationDate.ToString()).ToString("yyyy-MM-dd 23:58:59")}) 'for similar cols having dteRevaluationDate in db
+            params.Add(New SqlParameter("@dteRevaluationDate", SqlDbType.DateTime) With {.Value = Convert.ToDateTime(dteRevaluationDate.ToString()).ToString("yyyy-MM-dd 23:59:59.997")}) 'for similar cols having dteRevaluationDate in db
         End If
         params.Add(New SqlParameter("@SQSearchText", SqlDbType.NVarChar, 500) With {.Value = strSearchText})
         params.Add(New SqlParameter("@PageSize", SqlDbType.Int) With {.Value = pageSize})
@@ -510,7 +511,7 @@ Public Class frmVendorPickerNew
         If Me.IsForeignCurrencyRevaluation Then
             sp = "SPGetVendorsPickerForeignCurrencyRevaluationlist"
         Else
-            If dteRevaluationDate <> "00:00:00" Then
+            If dteRevaluationDate <> "00:00:00" AndAlso dteRevaluationDate <> CStr(#12:00:00 AM#) Then
                 sp = "SPGetVendorsPickerlistByRevaluationDate"
             Else
                 sp = "SPGetVendorsPickerlist"
@@ -592,6 +593,7 @@ Public Class frmVendorPickerNew
                 ' iWorking must already be True before the thread starts. Otherwise the wait loop
                 ' below could see False and carry on before any data was fetched.
                 iWorking = True
+                exFetch = Nothing
                 Application.DoEvents()
                 ' The fetch runs on its own STA thread while this thread polls every 20 ms. The
                 ' loop ends only when GetVendorRecordsCmd clears iWorking, which it does after its
@@ -603,6 +605,9 @@ Public Class frmVendorPickerNew
                 Do Until iWorking = False
                     Threading.Thread.Sleep(20)
                 Loop
+                If exFetch IsNot Nothing Then
+                    Throw exFetch
+                End If
 
                 'Perform the Search for the text typed in Val what returns from the stored procedure should be all
                 'the matched results it avoids unnecesary code in here.
@@ -660,8 +665,11 @@ Public Class frmVendorPickerNew
                         btnNext.Enabled = False
                     End If
                     If _pickercontrol.thisView IsNot Nothing Then
-                        ' With Select All on, every row of the newly bound page is selected again.
+                        ' With Select All on, every row of the newly bound page is checked and selected again.
                         If _isForeignCurrencyRevaluation = True And blnSelectAll = True Then
+                            For Each drSelect As DataRow In dt_Vendor.Rows
+                                drSelect("bitSelect") = True
+                            Next
                             _pickercontrol.thisView.OptionsBehavior.AutoSelectAllInEditor = True
                             _pickercontrol.thisView.OptionsSelection.MultiSelect = True
                             _pickercontrol.thisView.OptionsSelection.MultiSelectMode = DevExpress.XtraGrid.Views.Grid.GridMultiSelectMode.RowSelect
@@ -939,6 +947,22 @@ Public Class frmVendorPickerNew
                     listVendNamePicked.Add(dt_Vendor.Rows(i)("strVendDesc"), dt_Vendor.Rows(i)("strVendName"))
                 End If
             Next
+            ' Select All also covers the pages not shown, which are read here one page at a time.
+            Dim intShownPage As Integer = iPageNum
+            For p As Integer = 1 To Math.Ceiling(intRowCount / 12)
+                If p <> intShownPage Then
+                    iPageNum = p
+                    Dim dtPage As DataTable = GetVendorsFromDatabase(txtSearch.Text)
+                    If dtPage IsNot Nothing Then
+                        For Each drPage As DataRow In dtPage.Rows
+                            If Not (btnInactive.Visible = False AndAlso CBool(drPage.Item(15))) Then
+                                listVendNamePicked.Add(drPage.Item(1), drPage.Item(0))
+                            End If
+                        Next
+                    End If
+                End If
+            Next
+            iPageNum = intShownPage
         Else
             If _pickercontrol.thisView.IsMultiSelect = False And _pickercontrol.thisView.GetFocusedRow.GetType Is GetType(DataRowView) And Not blnSelectAll = True Then
 
@@ -1279,10 +1303,11 @@ Public Class frmVendorPickerNew
         If _isForeignCurrencyRevaluation = True Then
             Try
                 For i As Integer = 0 To _pickercontrol.thisView.RowCount - 1
-                    ' Copies checkbox edits back by position, which relies on grid row i and
-                    ' dt_Vendor row i being the same vendor. Any error here is ignored.
-                    If dt_Vendor.Rows(i)("bitSelect") <> _pickercontrol.thisView.GetRow(i)("bitSelect") Then
-                        dt_Vendor.Rows(i)("bitSelect") = _pickercontrol.thisView.GetRow(i)("bitSelect")
+                    ' Copies checkbox edits back through the row's data source index, so sorting
+                    ' or filtering the grid keeps each edit on its own vendor. Any error here is ignored.
+                    Dim intDataIndex As Integer = _pickercontrol.thisView.GetDataSourceRowIndex(i)
+                    If dt_Vendor.Rows(intDataIndex)("bitSelect") <> _pickercontrol.thisView.GetRow(i)("bitSelect") Then
+                        dt_Vendor.Rows(intDataIndex)("bitSelect") = _pickercontrol.thisView.GetRow(i)("bitSelect")
                     End If
                 Next
             Catch
@@ -1294,6 +1319,10 @@ Public Class frmVendorPickerNew
     ''' Shared between the UI thread and the fetch thread started in RefreshForm.
     ''' </summary>
     Dim iWorking As Boolean = False
+    ''' <summary>
+    ''' Error raised by the fetch thread, or Nothing when the last fetch succeeded.
+    ''' </summary>
+    Dim exFetch As Exception = Nothing
     ''' <summary>
     ''' True while the grid shows revaluation checkboxes. OK then collects the checked rows rather
     ''' than the selection.
