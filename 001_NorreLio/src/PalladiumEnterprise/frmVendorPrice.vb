@@ -136,7 +136,7 @@ Public Class frmVendorPrice
         Try
 
             If eModule = ModuleType.AP Then
-                Dim frmInvPick As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.ItemService, "", "", False, "REGULAR", "", False, False, "", False, "")
+                Using frmInvPick As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.ItemService, "", "", False, "REGULAR", "", False, False, "", False, "")
                 frmInvPick.btnInactive.Visible = True
                 frmInvPick.tsInactiveSep.Visible = True
                 If frmInvPick.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
@@ -144,16 +144,18 @@ Public Class frmVendorPrice
                 End If
                 Me.txtNumber.Text = frmInvPick.strPickedPart
                 Me.txtDescription.Text = frmInvPick.strPickedPartDesc
+                End Using
             Else
-                Dim frmVendDialog As New frmVendorPickerNew(True, "", "", Date.MinValue, False, "", Nothing)
+                Using frmVendDialog As New frmVendorPickerNew(True, "", "", Date.MinValue, False, "", Nothing)
                 frmVendDialog.btnInactive.Visible = True
                 frmVendDialog.tsInactiveSep.Visible = True
                 If frmVendDialog.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Exit Sub
                 Me.txtNumber.Text = frmVendDialog.strVendNumberPicked
                 Me.txtDescription.Text = frmVendDialog.strVendNamePicked
-                ' A new supplier can change the currency. The rate is not refetched; cmdExchange
-                ' does that.
+                ' A new supplier can change the currency. The rate is refetched for that currency.
                 GetCurrencyDesc()
+                LoadExchangeRate()
+                End Using
             End If
         Catch
         End Try
