@@ -1226,9 +1226,13 @@ ReOpen1:
 				Dim APAccountType As String = CType(GetTenderType.ExecuteScalar, String)
 
 				'save files
-				Dim cmdDeleteFileData As New SqlCommand("DELETE FROM tblVendorF WHERE strVendName = @SQstrVendName", cn, tmConn)
+				Dim cmdDeleteFileData As New SqlCommand("DELETE FROM tblVendorF WHERE strVendName = @SQstrVendName OR strVendName = @SQstrNewVendName", cn, tmConn)
 				cmdDeleteFileData.Parameters.AddWithValue("@SQstrVendName", VendName)
+				cmdDeleteFileData.Parameters.AddWithValue("@SQstrNewVendName", objVendor.txtVendorNumber.Text)
 				cmdDeleteFileData.ExecuteNonQuery()
+				For Each oFile As clFile In objVendor.oFileList
+					oFile.strVendName = objVendor.txtVendorNumber.Text
+				Next
 				Dim FileTable As DataTable = ConvertToDataTable(objVendor.oFileList)
 
 				' FireTriggers makes the bulk insert run table triggers, which plain SqlBulkCopy
@@ -1361,11 +1365,11 @@ ReOpen1:
 						cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrField12", "")
 						If lboIsForeign = False Then
 							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrSubFormated", oCurrencyFormat.FormatNumberToCurrency(TransAmt, objVendor.cboCurrencyCodes.Text))
-							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(TransAmt, objVendor.cboCurrencyCodes.Text))
+							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(0D, objVendor.cboCurrencyCodes.Text))
 							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrTotFormatted", oCurrencyFormat.FormatNumberToCurrency(TransAmt, objVendor.cboCurrencyCodes.Text))
 						Else
 							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrSubFormated", oCurrencyFormat.FormatNumberToCurrency(TransAmtF, objVendor.cboCurrencyCodes.Text))
-							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(TransAmtF, objVendor.cboCurrencyCodes.Text))
+							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(0D, objVendor.cboCurrencyCodes.Text))
 							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrTotFormatted", oCurrencyFormat.FormatNumberToCurrency(TransAmtF, objVendor.cboCurrencyCodes.Text))
 						End If
 
@@ -1528,7 +1532,7 @@ ReOpen1:
 					cmdLoop.ExecuteNonQuery()
 				End If
 
-				Dim cmdUpdateVendInvLookup As New SqlCommand("INSERT INTO tblInvVend (strPartNumber,strVendName,strItemCode,strItemDesc,intWarrantyDays,decPrice,bitPreferred,decDiscPerc,decLandedCostFactor,decLocalPrice,decOnHand,decAvail,bitOtherCmp) VALUES (@SQstrPartNumber,@SQstrVendName,@SQstrItemCode,@SQstrItemDesc,@SQintWarrantyDays,@SQdecPrice,@SQbitPreferred,@SQdecDiscPerc,@SQdecLocalPrice,@SQdecLandedCostFactor,0,0,0)", cn, tmConn)
+				Dim cmdUpdateVendInvLookup As New SqlCommand("INSERT INTO tblInvVend (strPartNumber,strVendName,strItemCode,strItemDesc,intWarrantyDays,decPrice,bitPreferred,decDiscPerc,decLandedCostFactor,decLocalPrice,decOnHand,decAvail,bitOtherCmp) VALUES (@SQstrPartNumber,@SQstrVendName,@SQstrItemCode,@SQstrItemDesc,@SQintWarrantyDays,@SQdecPrice,@SQbitPreferred,@SQdecDiscPerc,@SQdecLandedCostFactor,@SQdecLocalPrice,0,0,0)", cn, tmConn)
 				' Row 0 is the header, so data starts at 1.
 				For i As Integer = 1 To (objVendor.flxItemVendors.Rows.Count - 1)
 					If objVendor.flxItemVendors.Item(i, 14) Is Nothing = False Then
@@ -1545,7 +1549,7 @@ ReOpen1:
 							' inserted. Otherwise the existing row is updated by ID.
 							If CType(objVendor.flxItemVendors.Item(i, 13), Integer) = 0 Then
 
-								cmdUpdateVendInvLookup = New SqlCommand("INSERT INTO tblInvVend (strPartNumber,strVendName,strItemCode,strItemDesc,intWarrantyDays,decPrice,bitPreferred,decDiscPerc,decLandedCostFactor,decLocalPrice,decOnHand,decAvail,bitOtherCmp) VALUES (@SQstrPartNumber,@SQstrVendName,@SQstrItemCode,@SQstrItemDesc,@SQintWarrantyDays,@SQdecPrice,@SQbitPreferred,@SQdecDiscPerc,@SQdecLocalPrice,@SQdecLandedCostFactor,0,0,0)", cn, tmConn)
+								cmdUpdateVendInvLookup = New SqlCommand("INSERT INTO tblInvVend (strPartNumber,strVendName,strItemCode,strItemDesc,intWarrantyDays,decPrice,bitPreferred,decDiscPerc,decLandedCostFactor,decLocalPrice,decOnHand,decAvail,bitOtherCmp) VALUES (@SQstrPartNumber,@SQstrVendName,@SQstrItemCode,@SQstrItemDesc,@SQintWarrantyDays,@SQdecPrice,@SQbitPreferred,@SQdecDiscPerc,@SQdecLandedCostFactor,@SQdecLocalPrice,0,0,0)", cn, tmConn)
 							Else
 								cmdUpdateVendInvLookup = New SqlCommand("UPDATE tblInvVend SET strPartNumber = @SQstrPartNumber, strVendName = @SQstrVendName, strItemCode = @SQstrItemCode, strItemDesc = @SQstrItemDesc, intWarrantyDays = @SQintWarrantyDays, decPrice = @SQdecPrice, bitPreferred = @SQbitPreferred, decDiscPerc = @SQdecDiscPerc, decLocalPrice = @SQdecLocalPrice, decLandedCostFactor = @SQdecLandedCostFactor WHERE lngID = @SQlngID", cn, tmConn)
 
