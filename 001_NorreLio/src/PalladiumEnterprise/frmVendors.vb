@@ -30,7 +30,7 @@ Namespace NorreLio.PalladiumEnterprise
             VendorNameAdded = ""
 StartOver:
 99:
-            Dim oNewVendor As New frmVendor(True)
+            Using oNewVendor As New frmVendor(True)
             With oNewVendor
                 .cmdAddAnother.Visible = True
                 .cboDelMethod.SelectedIndex = 0
@@ -207,12 +207,11 @@ StartOver:
                         ' An empty user department leaves "- None -" selected.
                         If PL_oCurrentUser.APDefaultDepartment.Length > 0 Then
                             For intIndex As Integer = 1 To .cboDepartment.Items.Count - 1
-                                ' The department number is read from the first four characters of
-                                ' the item text. This relies on numbers that fill those four
-                                ' characters, e.g. "1005 Sales" gives 1005. The loop does not stop
+                                ' The department number is read from the item text up to the
+                                ' first space, e.g. "1005 Sales" gives 1005. The loop does not stop
                                 ' on a match, so the last match wins. The save reads the number
                                 ' back the same way.
-                                If CInt(Mid(.cboDepartment.Items(intIndex), 1, 4)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
+                                If CInt(Split(CStr(.cboDepartment.Items(intIndex)), " ")(0)) = CInt(PL_oCurrentUser.APDefaultDepartment) Then
                                     .cboDepartment.SelectedIndex = intIndex
                                 End If
                             Next
@@ -644,7 +643,7 @@ StayOpen:
                         If oNewVendor.cboDepartment.SelectedIndex = 0 Or Not PL_DepartmentsEnabled Then
                             cmdMain.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                         Else
-                            cmdMain.Parameters.AddWithValue("@SQintDept", CInt(Mid(oNewVendor.cboDepartment.Text, 1, 4)))
+                            cmdMain.Parameters.AddWithValue("@SQintDept", CInt(Split(oNewVendor.cboDepartment.Text, " ")(0)))
                         End If
 
                         If Not PL_MulticurrencyEnabled Then
@@ -879,10 +878,10 @@ StayOpen:
                                 cmdInvoiceDocs.Parameters.AddWithValue("@SQdecExchange", 1D)
                             Else
                                 Dim dcTheExchangeRate As Decimal = 1
-                                If dcAmtSub <> 0 Then
+                                If dcAmtSubF <> 0 Then
                                     ' The rate is home amount per foreign unit, rounded to six
                                     ' places. Example: 1500.00 home for 100.00 foreign gives
-                                    ' 15.000000. A zero home amount keeps the rate at 1.
+                                    ' 15.000000. A zero foreign amount keeps the rate at 1.
                                     dcTheExchangeRate = Math.Round(dcAmtSub / dcAmtSubF, 6)
                                 End If
 
@@ -897,7 +896,7 @@ StayOpen:
                             If .cboDepartment.SelectedIndex = 0 Or Not PL_DepartmentsEnabled Then
                                 cmdInvoiceDocs.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                             Else
-                                cmdInvoiceDocs.Parameters.AddWithValue("@SQintDept", CInt(Mid(.cboDepartment.Text, 1, 4)))
+                                cmdInvoiceDocs.Parameters.AddWithValue("@SQintDept", CInt(Split(.cboDepartment.Text, " ")(0)))
                             End If
                             cmdInvoiceDocs.Parameters.AddWithValue("@SQstrField1", "")
                             cmdInvoiceDocs.Parameters.AddWithValue("@SQstrField2", "")
@@ -913,12 +912,12 @@ StayOpen:
                             cmdInvoiceDocs.Parameters.AddWithValue("@SQstrField12", "")
                             If Not blnInvoiceIsForeign Then
                                 cmdInvoiceDocs.Parameters.AddWithValue("@SQstrSubFormated", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(dcAmtSub, .cboCurrencyCodes.Text))
-                                cmdInvoiceDocs.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(dcAmtSub, .cboCurrencyCodes.Text))
+                                cmdInvoiceDocs.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(0D, .cboCurrencyCodes.Text))
                                 cmdInvoiceDocs.Parameters.AddWithValue("@SQstrTotFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(dcAmtSub, .cboCurrencyCodes.Text))
                             Else
 
                                 cmdInvoiceDocs.Parameters.AddWithValue("@SQstrSubFormated", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(dcAmtSubF, .cboCurrencyCodes.Text))
-                                cmdInvoiceDocs.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(dcAmtSubF, .cboCurrencyCodes.Text))
+                                cmdInvoiceDocs.Parameters.AddWithValue("@SQstrVATFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(0D, .cboCurrencyCodes.Text))
                                 cmdInvoiceDocs.Parameters.AddWithValue("@SQstrTotFormatted", mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(dcAmtSubF, .cboCurrencyCodes.Text))
                             End If
                             cmdInvoiceDocs.Parameters.AddWithValue("@SQstrPaidBy", strNewTenderTypeName)
@@ -999,7 +998,7 @@ StayOpen:
                                 cmdVendorTrans.Parameters.AddWithValue("@SQdecExchange", 1D)
                             Else
                                 Dim dcTheExchangeRate As Decimal = 1
-                                If dcAmtSub <> 0 Then
+                                If dcAmtSubF <> 0 Then
                                     dcTheExchangeRate = Math.Round(dcAmtSub / dcAmtSubF, 6)
                                 End If
                                 cmdVendorTrans.Parameters.AddWithValue("@SQdecInvAmountF", dcAmtSubF)
@@ -1360,6 +1359,7 @@ StayOpen:
                     End Try
                 End Try
             End With
+            End Using
 
         End Sub
 
