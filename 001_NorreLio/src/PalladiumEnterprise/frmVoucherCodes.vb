@@ -98,7 +98,7 @@ Public Class frmVoucherCodes
     Private Sub GetServiceItems()
         Try
             ' The list is rebuilt from empty, each part number followed by a bar, for example
-            ' "P1|P2|". Errors are swallowed, leaving whatever had been added.
+            ' "P1|P2|". Errors are reported, leaving whatever had been added.
             flxVouchers.Cols(6).ComboList = ""
             If Not (cn.State = ConnectionState.Open) Then
                 cn.Open()
@@ -111,6 +111,7 @@ Public Class frmVoucherCodes
                 rdr.Close()
             End Using
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
             Try
                 Select Case cn.State
@@ -333,13 +334,16 @@ Public Class frmVoucherCodes
         Finally
             ' Logout runs even when the import failed.
             frmProgressD.Close()
-            If (intProvider = 0) Then
-                'Nashuatec Retail
-                oClientRetail.Logout()
-            ElseIf (intProvider = 1) Then
-                'Nashuatec TS 84
-                oClientTest.Logout()
-            End If
+            Try
+                If (intProvider = 0) Then
+                    'Nashuatec Retail
+                    oClientRetail.Logout()
+                ElseIf (intProvider = 1) Then
+                    'Nashuatec TS 84
+                    oClientTest.Logout()
+                End If
+            Catch
+            End Try
 
             ' Reloading the grid here replaces any part numbers picked but not yet saved. It does
             ' not reset tsbSave, so the close prompt still appears afterwards.
@@ -395,7 +399,7 @@ Public Class frmVoucherCodes
                 flxVouchers.ClearFilter(2)
 
                 'Builds the Filter Definition
-                StrDefine = String.Format("<ColumnFilters><ColumnFilter ColumnIndex={0}0{0}><ConditionFilter AndConditions={0}True{0}><Condition Operator={0}Contains{0} Parameter={0}{1}{0} /></ConditionFilter></ColumnFilter><ColumnFilter ColumnIndex={0}1{0}><ConditionFilter AndConditions={0}True{0}><Condition Operator={0}Contains{0} Parameter={0}{1}{0} /></ConditionFilter></ColumnFilter></ColumnFilters>", C, S)
+                StrDefine = String.Format("<ColumnFilters><ColumnFilter ColumnIndex={0}2{0}><ConditionFilter AndConditions={0}True{0}><Condition Operator={0}Contains{0} Parameter={0}{1}{0} /></ConditionFilter></ColumnFilter></ColumnFilters>", C, S)
 
                 'Sets the Filter and Applies It
                 flxVouchers.FilterDefinition = StrDefine
@@ -447,8 +451,9 @@ Public Class frmVoucherCodes
             ' When the form is shown with ShowDialog, setting DialogResult also closes it.
             DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-            ' Errors are rolled back without a message, and tsbSave stays enabled, so closing
+            ' Errors are reported and rolled back, and tsbSave stays enabled, so closing
             ' still asks about unsaved changes.
+            mSystemVariables.ErrorDialog.Show(ex, Me, False)
             Try
                 If Not (trnSQL Is Nothing) Then
                     trnSQL.Rollback()
