@@ -56,7 +56,8 @@ Public Class frmVoucherMapping
             End Using
 
         Catch ex As Exception
-            ' On failure the item list may be empty or partial, and no error is shown.
+            ' On failure the item list may be empty or partial, and the error is shown.
+            ErrorDialog.Show(ex, Me, False)
             Return
         Finally
             Try
@@ -189,6 +190,8 @@ Public Class frmVoucherMapping
                 If Trans IsNot Nothing Then Trans.Rollback()
             Catch
             End Try
+
+            ErrorDialog.Show(ex, Me, False)
 
         Finally
             Try
