@@ -200,6 +200,16 @@ Partial Public Class frmWHContainers
             Next J
         End If
 
+        ' Files attached to an unrecorded converted container are deleted before its GUID is replaced.
+        If btnRecord.Enabled = True And blnAdjusting = False And Len(strTempGuid) > 0 Then
+            Dim dal As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
+            Dim doc As New Global.Palladium.DAL.Document
+            doc.strDocumentNumber = strTempGuid
+            For Each d As Global.Palladium.DAL.Document In dal.Documents_Search(doc)
+                dal.Documents_Delete(d.lngDocumentID.Value)
+            Next
+        End If
+
         blnRecordInProgress = False
         TabControl1.SelectedTab = tpgItems
 
