@@ -105,10 +105,10 @@ Partial Public Class frmWHContainers
             myRow.Item(11) = ""
             myRow.Item(12) = ""
           Else
-            myRow.Item(9) = CStr(drDT.Item(10))
-            myRow.Item(10) = CStr(drDT.Item(11))
-            myRow.Item(11) = CStr(drDT.Item(12))
-            myRow.Item(12) = CStr(drDT.Item(13))
+            myRow.Item(9) = CStr(drDT.Item(9))
+            myRow.Item(10) = CStr(drDT.Item(10))
+            myRow.Item(11) = CStr(drDT.Item(11))
+            myRow.Item(12) = CStr(drDT.Item(12))
           End If
 
           myRow.Item(13) = CDec(drDT.Item(8))
