@@ -237,6 +237,7 @@ Public Class frmWHContainersPrint
             For Each itmX As ListViewItem In lvwPrintBatch.CheckedItems
 
                 Dim rptGeneric As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+                Try
                 ' A fresh ReportDocument is loaded from a temporary copy of the report file at
                 ' frmSets.MS for every container.
                 rptGeneric.Load(strRptPath, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
@@ -395,6 +396,7 @@ Public Class frmWHContainersPrint
                 ' One copy, collated; start and end page 0 print all pages.
                 rptGeneric.PrintToPrinter(1, True, 0, 0)
 
+                Finally
                 'Close PDF
                 Try
                     If rptGeneric IsNot Nothing Then
@@ -403,6 +405,7 @@ Public Class frmWHContainersPrint
                     GC.WaitForPendingFinalizers()
                     GC.Collect() 'Fix strange .net issue
                 Catch
+                End Try
                 End Try
 
             Next itmX
@@ -657,6 +660,7 @@ Public Class frmWHContainersPrint
                         rptGeneric.Close()
                     End If
                     ViewReport.cvrReportView.Dispose()
+                    ViewReport.Dispose()
                     GC.WaitForPendingFinalizers()
                     GC.Collect() 'Fix strange .net issue
                 Catch
