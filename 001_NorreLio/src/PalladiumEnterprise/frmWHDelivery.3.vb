@@ -231,8 +231,9 @@ Partial Public Class frmWHDelivery
                 If e.KeyCode = Keys.Enter Then
                     e.SuppressKeyPress = True
 
-                    ' Committing first lets the typed text go through AfterEdit before the picker
-                    ' opens.
+                    ' The grid raises KeyDown only while no cell editor is open (Enter in an open
+                    ' editor commits the typed text through AfterEdit), so nothing typed is lost
+                    ' here. Any edit still pending is discarded before the picker opens.
                     flxRatesServices.FinishEditing(True)
                     Dim ef As New C1.Win.C1FlexGrid.RowColEventArgs(flxRatesServices.Selection.r1, flxRatesServices.Selection.c1)
                     flxRatesServices_CellButtonClick(Nothing, ef)
@@ -289,6 +290,7 @@ Partial Public Class frmWHDelivery
         ' service-type dialog may have changed the list.
         Dim strServiceTypeSelect = CStr(cboServiceType.SelectedItem)
         cboServiceType.Items.Clear()
+        Try
         If cn.State <> ConnectionState.Open Then cn.Open()
 
         Dim cmd As New SqlClient.SqlCommand("SELECT strServiceTypeCode FROM tblServiceTypes WHERE bitInactive = 0 ORDER BY strServiceTypeCode", cn)
@@ -298,6 +300,11 @@ Partial Public Class frmWHDelivery
             End While
             dr.Close()
         End Using
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch : End Try
+        End Try
         cboServiceType.SelectedItem = strServiceTypeSelect
     End Sub
 
