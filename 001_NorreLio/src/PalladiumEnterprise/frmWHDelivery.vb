@@ -51,6 +51,7 @@ Partial Public Class frmWHDelivery
         ' re-enter. Each exit path below clears the flag.
         If blnRatesServicesUpdating = False Then
             blnRatesServicesUpdating = True
+            Try
             optFixedRate.Checked = False
             optFixedCost.Checked = True
             pnlRateOptions.Enabled = True
@@ -161,7 +162,7 @@ Partial Public Class frmWHDelivery
                     ' also match the current row's column 6 value as decMinCharge.
                     SelectedRows = dtRatesServices.Select("strPartNumber = '" & ItemCode.Replace("'", "''") & _
                                                                     "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod) & _
-                                                                    "' AND strTaxCode = '" & flxRatesServices.Rows(flxRatesServices.Row).Item(4) & _
+                                                                    "' AND strTaxCode = '" & Convert.ToString(flxRatesServices.Rows(flxRatesServices.Row).Item(4)).Replace("'", "''") & _
                                                                      "' AND decMinCharge = '" & flxRatesServices.Rows(flxRatesServices.Row).Item(6) & "'")
                 End If
 
@@ -209,6 +210,9 @@ Partial Public Class frmWHDelivery
                 ValidateGridAddNewIfNeeded()
                 blnRatesServicesUpdating = False
             End If
+            Finally
+                blnRatesServicesUpdating = False
+            End Try
         End If
 
     End Sub
