@@ -47,6 +47,7 @@ Public Class frmWHPickTicketsPrint
             tslCoName.Text = mSysVariables.PL_CurrentCompanyName
             ColumnHeader7.Text = mSystemVariables.PL_NameCustomer
             cboFilter.SelectedIndex = 0
+            cboLocation.Items.Clear()
             cboLocation.Items.Add("<<ALL Locations>>")
             ' Only locations of type 0 are read. The second column counts the security rows for
             ' each location; the third is the current user's row, if any.
@@ -62,6 +63,7 @@ Public Class frmWHPickTicketsPrint
                 Loop
                 rstTemp.Close()
             End Using
+            cboDepartment.Items.Clear()
             cboDepartment.Items.Add("<<ALL Departments>>")
             If mSystemVariables.PL_DepartmentsEnabled = True Then
                 Dim cmdTempDepts As New SqlClient.SqlCommand("SELECT intDept, strDesc FROM tblDepartments (NOLOCK)", mSystemVariables.cn)
@@ -138,10 +140,9 @@ Public Class frmWHPickTicketsPrint
                 ' ON clause, so they must be added before the WHERE clause below. For an inner
                 ' join this filters the same as a WHERE condition.
                 If cboDelMethods.SelectedIndex > 0 Then
-                    cmdTemp.CommandText &= "  AND OD.strDelMethodCode LIKE @SQstrDelMethodCode"
-                    ' Wildcards on both sides make this a substring match, so any delivery code
-                    ' containing the selected code also matches.
-                    cmdTemp.Parameters.AddWithValue("@SQstrDelMethodCode", "%" & cboDelMethods.Text & "%")
+                    cmdTemp.CommandText &= "  AND OD.strDelMethodCode = @SQstrDelMethodCode"
+                    ' Only the selected delivery code matches.
+                    cmdTemp.Parameters.AddWithValue("@SQstrDelMethodCode", cboDelMethods.Text)
                 End If
                 If cboLocation.SelectedIndex > 0 Then
                     cmdTemp.Parameters.AddWithValue("@SQLocation", cboLocation.Text)
@@ -205,6 +206,7 @@ Public Class frmWHPickTicketsPrint
         btnSelectAll_Click(sender, e)
         btnPrint_Click(sender, e)
         blnNoPrompts = False    'return form to original settings
+        strAutoPrintOrderNr = ""
     End Sub
 
     Public Sub BatchListPrint()
@@ -496,10 +498,10 @@ Public Class frmWHPickTicketsPrint
                                         rowDT.Item(8) = CInt(rowDocTemp.Item(27))
                                         dsOrders.Tables("tblPickTicketsDTSerial").Rows.Add(rowDT)
                                         intLineCtr += 1
-                                        ' Only an exact zero stops the loop. When stock falls
-                                        ' short, every available row is listed and the remainder
-                                        ' stays positive.
-                                        If dbSerialLotQty = 0 Then Exit Do
+                                        ' The loop stops once nothing remains to be supplied. When
+                                        ' stock falls short, every available row is listed and the
+                                        ' remainder stays positive.
+                                        If dbSerialLotQty <= 0 Then Exit Do
                                     Loop
                                 Else    'no stock record in tblinvext
                                     ' With no stock rows at all, a single placeholder line with
@@ -521,10 +523,11 @@ Public Class frmWHPickTicketsPrint
                         End If
                     Next
                 End If
-                ' A ticket whose lines are all removed by the stock filter prints nothing here but
-                ' remains checked, so the final step still marks it printed.
+                ' A ticket whose lines are all removed by the stock filter prints nothing here and
+                ' is unchecked, so the final step does not mark it printed.
                 If dsOrders.Tables("tblPickTicketsDT").Rows.Count > 0 Then
                     Dim crPickTickets As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+                    Try
                     ' Loads from a temporary copy of the report file rather than the file itself.
                     crPickTickets.Load(strFormWHTK, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
                     crPickTickets.SetDataSource(dsOrders)
@@ -591,6 +594,7 @@ Public Class frmWHPickTicketsPrint
                     End Try
                     ' One copy, collated. Page numbers 0 and 0 print all pages.
                     crPickTickets.PrintToPrinter(1, True, 0, 0)
+                    Finally
                     ' Cleanup sits in its own Try so a failure here does not report an error after
                     ' a successful print.
                     Try
@@ -599,6 +603,9 @@ Public Class frmWHPickTicketsPrint
                         GC.Collect()
                     Catch
                     End Try
+                    End Try
+                Else
+                    itmTemp.Checked = False
                 End If
             Next
             'print batch list if requested
