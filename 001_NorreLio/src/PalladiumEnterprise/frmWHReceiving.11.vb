@@ -375,8 +375,8 @@ Partial Public Class frmWHReceiving
                             flxPurchases.Item(row, 63) = listInvBinExt(binIndex).strBinCode
                             flxPurchases.Item(row, 5) = listInvBinExt(binIndex).strBinCode
                             flxPurchases.Item(row, 59) = listInvBinExt(binIndex).lngBinId
-                            ' Records the line's current bin code and id, not the matched entry's.
-                            UpdateBinQtyAssignList(row, strPartNumber, strBinCode, decRowQty, lngBinId)
+                            ' Records the matched entry's bin code and id, as shown in the grid.
+                            UpdateBinQtyAssignList(row, strPartNumber, listInvBinExt(binIndex).strBinCode, decRowQty, listInvBinExt(binIndex).lngBinId)
 
                             'unassign items if bin qty changed
                             If CBool(flxPurchases.Item(row, 45)) And CDec(flxPurchases.Item(row, 61)) <> decRowQty Then
