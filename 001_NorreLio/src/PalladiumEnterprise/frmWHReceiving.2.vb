@@ -83,6 +83,7 @@ Partial Public Class frmWHReceiving
 
             Dim XWTransactions As Xml.XmlTextWriter = Nothing
             XWTransactions = New Xml.XmlTextWriter(strFile, Nothing)
+            Try
 
             XWTransactions.Formatting = Xml.Formatting.Indented
             XWTransactions.Indentation = 4
@@ -177,6 +178,11 @@ Partial Public Class frmWHReceiving
 
             XWTransactions.WriteEndElement()
             XWTransactions.Close()
+            Catch
+                XWTransactions.Close()
+                File.Delete(strFile)
+                Throw
+            End Try
 
             Dim strURL As String = ""
             strURL = "http://" & strIP & "/AM_Process_grv.Am" & _
@@ -186,6 +192,7 @@ Partial Public Class frmWHReceiving
 
             Try
                 progressDialog.proStatusBar.Value = 0
+                If progressDialog.proStatusBar.Maximum < 2 Then progressDialog.proStatusBar.Maximum = 2
                 progressDialog.lblStatus.Text = "Connecting to URL...."
                 Application.DoEvents()
                 Dim fileReader As StreamReader = File.OpenText(strFile)
@@ -214,6 +221,7 @@ Partial Public Class frmWHReceiving
 
                 Dim webresponse As Net.HttpWebResponse = DirectCast(request.GetResponse(), System.Net.HttpWebResponse)
                 Dim responseContent As String = New StreamReader(webresponse.GetResponseStream()).ReadToEnd
+                webresponse.Close()
                 If responseContent.Contains("UPDATED") Then
                 Else
                     Select Case Mid(responseContent, 1, 3)
@@ -301,6 +309,7 @@ Partial Public Class frmWHReceiving
                 End While
                 sqlRdr.Close()
             End Using
+            If cn.State <> ConnectionState.Closed Then cn.Close()
             If bHigher Then
                 Dim intSelBatch As Integer = CType(cboRevisionNumbers.SelectedItem.ToString, Integer)
                 Dim frmGRV As New frmGRVReceiving(txtDocNumber.Text, intSelBatch, "Receiving", txtVendNumber.Text)
