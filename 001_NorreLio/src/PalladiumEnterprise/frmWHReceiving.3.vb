@@ -58,7 +58,7 @@ Partial Public Class frmWHReceiving
                     End If
 
                     newrow(7) = CDec(DtRow("decTotal"))
-                    newrow(8) = CStr(DtRow("strCustDesc"))
+                    newrow(8) = If(IsDBNull(DtRow("strCustDesc")), "", CStr(DtRow("strCustDesc")))
                     newrow(9) = CInt(DtRow("intRevisionNumber"))
                     newrow(10) = CInt(DtRow("intModule"))
 
@@ -167,9 +167,9 @@ Partial Public Class frmWHReceiving
                 newrow(10) = CStr(itemdetail.Rows(0)("TaxCode"))
                 newrow(11) = Math.Round(CDec(itemdetail.Rows(0)("TaxAmount")), 2)
                 newrow(12) = Math.Round(CDec(itemdetail.Rows(0)("LineTotal")), 2)
-                ' The marker sits one revision above the first stored row with this transaction
-                ' ID.
-                newrow(13) = CInt(itemdetail.Rows(0)("RevisionNumber")) + 1
+                ' The marker sits one revision above the last revision recorded as holding this
+                ' line.
+                newrow(13) = filteredrevnumber.Item(i) + 1
                 newrow(14) = itemdetail.Rows(0)("uidTransactionFieldID")
                 ' True marks a synthesized dropped-line row; rows loaded from the database carry
                 ' False.
@@ -232,8 +232,8 @@ Partial Public Class frmWHReceiving
                 Dim uriSource As New Uri("pack://application:,,,/Resources/Document_Black_List.ico", UriKind.RelativeOrAbsolute)
                 rptr.Icon = Windows.Media.Imaging.BitmapFrame.Create(uriSource)
                 rptr.vvReport.LoadDocument(aReportOrigInv)
-                rptr.ShowDialog()
                 AddHandler rptr.Closed, AddressOf RptReportViewerClosed
+                rptr.ShowDialog()
 
                 ' Without a parent form there is nothing to close or hide.
                 If IsNothing(Me.ParentForm) Then
