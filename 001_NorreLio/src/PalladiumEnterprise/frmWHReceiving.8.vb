@@ -104,9 +104,12 @@ Partial Public Class frmWHReceiving
                 ' row keeps its stored bytes and any later rows are not converted either.
                 For Each row As DataRow In dsView.tblCompany
                     If Not IsDBNull(row("imgLogo")) Then
-                        Dim objImg As Object = New Bitmap(New IO.MemoryStream(CType(row("imgLogo"), Byte())))
-                        ' The logo is reduced to 120 by 120 before it reaches the report.
-                        row("imgLogo") = ImageHelper.ConvertImage(CType(objImg, Bitmap), 120, 120, 100, "")
+                        Using msImg As New IO.MemoryStream(CType(row("imgLogo"), Byte()))
+                            Using objImg As Bitmap = New Bitmap(msImg)
+                                ' The logo is reduced to 120 by 120 before it reaches the report.
+                                row("imgLogo") = ImageHelper.ConvertImage(CType(objImg, Bitmap), 120, 120, 100, "")
+                            End Using
+                        End Using
                     End If
                 Next
             Catch
@@ -366,17 +369,19 @@ Partial Public Class frmWHReceiving
             ' report shows text instead of markup. NULL descriptions are left as they are.
             For Each row As DataRow In dsView.tblOrderDocPGDT
                 If Not IsDBNull(row("strPartExtendedDesc")) Then
-                    Dim rt As New DevExpress.XtraRichEdit.RichEditControl
-                    rt.HtmlText = CStr(row("strPartExtendedDesc"))
-                    row("strPartExtendedDesc") = rt.Text
+                    Using rt As New DevExpress.XtraRichEdit.RichEditControl
+                        rt.HtmlText = CStr(row("strPartExtendedDesc"))
+                        row("strPartExtendedDesc") = rt.Text
+                    End Using
                 End If
             Next
 
             For Each row As DataRow In dsView.tblInv
                 If Not IsDBNull(row("strExtendedDesc")) Then
-                    Dim rt As New DevExpress.XtraRichEdit.RichEditControl
-                    rt.HtmlText = CStr(row("strExtendedDesc"))
-                    row("strExtendedDesc") = rt.Text
+                    Using rt As New DevExpress.XtraRichEdit.RichEditControl
+                        rt.HtmlText = CStr(row("strExtendedDesc"))
+                        row("strExtendedDesc") = rt.Text
+                    End Using
                 End If
             Next
 
