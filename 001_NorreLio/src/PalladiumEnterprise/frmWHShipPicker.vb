@@ -178,6 +178,7 @@ Public Class frmWHShipPicker
             ' The list is cleared before the query runs, so a failed query leaves it empty rather
             ' than stale.
             lvwInvLines.Items.Clear()
+            OK_Button.Visible = True
 
             Dim loadCommand As New SqlCommand
             loadCommand.Connection = cn
@@ -200,18 +201,17 @@ Public Class frmWHShipPicker
                 loadCommand.Parameters.AddWithValue("@SQCustID", txtCustName.Text)
             ElseIf Len(txtDeliveryRoute.Text) > 0 Then
                 ' Same query as the customer branch, but it reaches the route through
-                ' tblCustomerLoc. A customer with several locations on the route can therefore
-                ' return the same line more than once.
+                ' tblCustomerLoc. That table is used in an IN filter, so a customer with several
+                ' locations on the route still returns each line once.
                 loadCommand.CommandText = "SELECT tblInvoiceDoc.strCustName, tblInvoiceDoc.strInvDocID, tblInvoiceDoc.strShipTo, " & _
                                           "MASTERTABLE.intLineNo, MASTERTABLE.strPartNumber, MASTERTABLE.strPartDesc, " & _
                                           "MASTERTABLE.decQty, " & _
                                           "(SELECT ISNULL(SUM(decShpQty),0) FROM tblShipmentsDT WHERE strInvDocID = tblInvoiceDoc.strInvDocID AND intLineNo = MASTERTABLE.intLineNo) AS QtyToShip " & _
                                            "FROM tblInvoiceDoc " & _
                                            "INNER JOIN tblInvoiceDocDT AS MASTERTABLE ON tblInvoiceDoc.strInvDocID = MASTERTABLE.strInvDocID " & _
-                                           "INNER JOIN tblCustomerLoc ON tblInvoiceDoc.strCustName = tblCustomerLoc.strCustName " & _
                                            "INNER JOIN tblCustomers ON tblInvoiceDoc.strCustName = tblCustomers.strCustName " & _
                                            "WHERE (tblInvoiceDoc.dteJournalDate BETWEEN @SQStart AND @SQEnd) " & _
-                                                "AND (tblCustomerLoc.strDelRouteCode = @SQDelRouteCode) AND (MASTERTABLE.intType IN (1, 11)) AND (MASTERTABLE.decQty > 0) " & _
+                                                "AND (tblInvoiceDoc.strCustName IN (SELECT tblCustomerLoc.strCustName FROM tblCustomerLoc WHERE tblCustomerLoc.strDelRouteCode = @SQDelRouteCode)) AND (MASTERTABLE.intType IN (1, 11)) AND (MASTERTABLE.decQty > 0) " & _
                                                 "AND (tblInvoiceDoc.bitHistoryTrans = 0) AND (tblInvoiceDoc.bitReserved = 0) " & _
                                                 "AND (MASTERTABLE.decQty > (SELECT ISNULL(SUM(decShpQty),0) FROM tblShipmentsDT WHERE strInvDocID = tblInvoiceDoc.strInvDocID AND intLineNo = MASTERTABLE.intLineNo)) "
                 loadCommand.Parameters.AddWithValue("@SQDelRouteCode", txtDeliveryRoute.Text)
@@ -252,7 +252,7 @@ Public Class frmWHShipPicker
             End Using
 
         Catch ex As Exception
-            ' No shown code makes OK visible again after this.
+            ' The next refresh makes OK visible again.
             OK_Button.Visible = False
             Call mSystemVariables.ErrorDialog.Show(ex, Me, False)
         Finally
@@ -348,7 +348,7 @@ Public Class frmWHShipPicker
                 insCount.Parameters.AddWithValue("@SQdteJournalDate", mSysVariables.dteSessionDate)
                 insCount.Parameters.AddWithValue("@SQdteRequired", mSysVariables.dteSessionDate)
                 insCount.Parameters.AddWithValue("@SQstrUserName", PL_oCurrentUser.UserName)
-                insCount.Parameters.AddWithValue("@SQstrCustName", txtCustName.Text)
+                insCount.Parameters.AddWithValue("@SQstrCustName", ItmL.Text)
                 insCount.Parameters.AddWithValue("@SQstrSoldTo", "History / Cleared Trans")
                 insCount.Parameters.AddWithValue("@SQstrShipTo", "History / Cleared Trans")
                 insCount.Parameters.AddWithValue("@SQstrReference", "History / Cleared Trans")
