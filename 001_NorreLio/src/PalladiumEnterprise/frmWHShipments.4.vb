@@ -340,6 +340,7 @@ Partial Public Class frmWHShipments
 
             Catch ex As Exception
                 ErrorDialog.Show(ex, Me, False)
+                Exit Sub
             Finally
                 Try
                     If CBool(cn.State) = True Then
@@ -476,21 +477,21 @@ Partial Public Class frmWHShipments
 
             cmdExec.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
 
+            ' The shipment row is deleted inside the transaction and rolled back on failure.
+            cmdExec.ExecuteNonQuery()
+
+            tran.Commit()
+
             Dim oDal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
             Dim oDocument = New Document()
 
             oDocument.strDocumentNumber = txtDocNumber.Text
             Dim documents = oDal.Documents_Search(oDocument)
 
-            ' Attached documents with this document number are deleted before the shipment row.
+            ' Attached documents with this document number are deleted after the shipment row is committed.
             For Each doc In documents
                 oDal.Documents_Delete(doc.lngDocumentID.Value)
             Next
-
-            ' The shipment row is deleted inside the transaction and rolled back on failure.
-            cmdExec.ExecuteNonQuery()
-
-            tran.Commit()
         Catch ex As Exception
 
             Try
