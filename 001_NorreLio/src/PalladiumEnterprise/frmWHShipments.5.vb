@@ -222,12 +222,17 @@ Partial Public Class frmWHShipments
                 "ORDER BY tblInvoiceDoc.strInvDocID, MASTERTABLE.intLineNo"
             sqlCmd.Parameters.AddWithValue("@strInvDocID", DocNumber)
 
+            Dim blnFirstLine As Boolean = True
             Using reader As SqlDataReader = sqlCmd.ExecuteReader
-                ' Each row read overwrites the same grid row, so only the last open line (the
-                ' highest intLineNo under the ORDER BY) stays in the grid. With no open line the
+                ' Each open line read gets its own grid row. With no open line the
                 ' LineNo cell stays empty, the detail lookup below finds no match, and the Catch
                 ' clears the form.
                 While reader.Read()
+                    If Not blnFirstLine Then
+                        flxRow = flxSales.Rows.Add()
+                        flxRow.Item(1) = DocNumber
+                    End If
+                    blnFirstLine = False
                     'line no
                     flxRow.Item(colShipmentsListtblShipmentsDT.LineNo) = Format(CType(reader.Item(3), Integer), "#,##0")
 
@@ -244,6 +249,9 @@ Partial Public Class frmWHShipments
                 End While
                 reader.Close()
             End Using
+
+            For intRow As Integer = 1 To flxSales.Rows.Count - 1
+            flxRow = flxSales.Rows(intRow)
 
             'unit of measure
             flxRow.Item(colShipmentsListtblShipmentsDT.UOM) = ""
@@ -353,6 +361,7 @@ Partial Public Class frmWHShipments
 
             'Total Weight
             decTotalWeight += CType(Math.Round(flxRow.Item(colShipmentsListtblShipmentsDT.ItemWeight) * flxRow.Item(colShipmentsListtblShipmentsDT.ShipQty), 3), Decimal)
+            Next
 
             ' The lines after this call re-open editing for the listed fields, so they must stay
             ' after it.
