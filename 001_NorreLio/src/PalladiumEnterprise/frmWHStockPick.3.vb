@@ -421,9 +421,9 @@ Partial Public Class frmWHStockPick
                     ' 13 and rounded to four places. For example, 12 units with factor 6 give 2,
                     ' or -2 on a negative line.
                     If dblQty <> dblQtyCount Then
-                        ' CInt rounds, so a value such as -0.4 becomes 0 and is treated as
-                        ' positive here.
-                        If CInt(flxSales(Row, 6)) < 0 Then
+                        ' CDec keeps the fraction, so a value such as -0.4 is treated as
+                        ' negative here.
+                        If CDec(flxSales(Row, 6)) < 0 Then
                             flxSales(Row, 6) = Math.Round(dblQtyCount / flxSales(Row, 13), 4) * -1
                         Else
                             flxSales(Row, 6) = Math.Round(dblQtyCount / flxSales(Row, 13), 4)
@@ -468,7 +468,7 @@ Partial Public Class frmWHStockPick
                     ' Unlike the OK path, columns 16 and 4 are left as they are, and FlxAfterEdit
                     ' is called for column 1.
                     If dblQty <> dblCount Then
-                        If CInt(flxSales(Row, 6)) < 0 Then
+                        If CDec(flxSales(Row, 6)) < 0 Then
                             flxSales(Row, 6) = Math.Round(dblCount / flxSales(Row, 13), 4) * -1
                         Else
                             flxSales(Row, 6) = Math.Round(dblCount / flxSales(Row, 13), 4)
