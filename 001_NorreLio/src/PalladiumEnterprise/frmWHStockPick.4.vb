@@ -384,7 +384,7 @@ Partial Public Class frmWHStockPick
                                              "WHERE tblPickTicketsDTSerial.strPkTkDocID = @SQDocNumber " & _
                                              "AND tblPickTicketsDTSerial.intLineNo = @SQLineNo ORDER BY tblPickTicketsDTSerial.lngID", mSystemVariables.cn)
                     cmdSelect3.Parameters.AddWithValue("@SQDocNumber", DocNumber)
-                    cmdSelect3.Parameters.AddWithValue("@SQLineNo", i)
+                    cmdSelect3.Parameters.AddWithValue("@SQLineNo", CInt(Me.flxSales.Item(i, 0)))
 
                     ' A fresh collection is built for each tracked row. It becomes the row's
                     ' UserData only when it holds at least one serial or lot.
