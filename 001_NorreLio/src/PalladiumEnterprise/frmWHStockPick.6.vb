@@ -644,8 +644,8 @@ RETRY_CONNECTION:
                             If rdr.Item(6) Then oSerialAdjust.ExpiryDate = rdr.Item(7)
                             ' The serial/lot type comes from grid column 10.
                             oSerialAdjust.SerialLotType = intSerialQty
-                            oSerialAdjust.DimensionExists = rdr.Item(9)
-                            oSerialAdjust.Dimension = rdr.Item(10)
+                            oSerialAdjust.DimensionExists = rdr.Item(10)
+                            oSerialAdjust.Dimension = rdr.Item(11)
                             oSerialAdjust.Bin = rdr.Item(12)
                             oSerialAdjust.BinID = rdr.Item(9)
                             oSerialAdjust.PartNumber = rdr.Item(13)
