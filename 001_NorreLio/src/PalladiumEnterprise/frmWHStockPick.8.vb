@@ -123,7 +123,7 @@ Partial Public Class frmWHStockPick
             If blnfBin = True Then OpenBinPicker(row)
             ' Column 16 records the quantity assigned in this pass. Later calls compare column 6
             ' against it to detect a changed pick.
-            flxSales(row, 16) = decIssueQty
+            flxSales(row, 16) = flxSales(row, 6)
         Catch ex As Exception
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
             ' Any error closes the whole screen, not just this row's bin lookup.
