@@ -42,7 +42,7 @@ Partial Public Class frmWHStockPick
                 lstBOM = New List(Of InvBOM)
             End If
             lstItem = New List(Of InvBOM)
-            lstItem = dal.GetItemBOM(dtpDocDate.Value, flxSales.Item(flxSales.Row, 1), flxSales.Item(flxSales.Row, 3), "", "", 0, GPCalcLPP, GPCalcInvLevel, strCustomerPricelist)
+            lstItem = dal.GetItemBOM(dtpDocDate.Value, flxSales.Item(row, 1), flxSales.Item(row, 3), "", "", 0, GPCalcLPP, GPCalcInvLevel, strCustomerPricelist)
 
             ' Component line numbers start at 1 within each sales line. The bin entry's intRowId
             ' reuses the same number so each bin issue matches its component.
@@ -51,7 +51,7 @@ Partial Public Class frmWHStockPick
             For Each item In lstItem
                 ' Used quantity is the per-unit BOM quantity times the line quantity in column 6.
                 ' For example, 2.5 per unit times 4 units gives 10.
-                item.decUsedQty = item.decBOMQty * CDec(flxSales.Item(flxSales.Row, 6))
+                item.decUsedQty = item.decBOMQty * CDec(flxSales.Item(row, 6))
                 item.decQty = item.decUsedQty
                 item.intMainLineNo = flxSales.Item(row, 15)
                 item.intLineNo = intItemCount
@@ -59,7 +59,7 @@ Partial Public Class frmWHStockPick
                 lstBOM.Add(item)
 
                 binext = New InvBinExt
-                binext.decIssueQty = item.decBOMQty * CDec(flxSales.Item(flxSales.Row, 6))
+                binext.decIssueQty = item.decBOMQty * CDec(flxSales.Item(row, 6))
                 binext.intMainRowId = flxSales.Item(row, 15)
                 binext.intRowId = intItemCount
                 binext.lngBinId = item.lngBinId
@@ -132,8 +132,9 @@ Partial Public Class frmWHStockPick
     ''' </summary>
     Private Sub LoadBOMDoc(ByVal strDocId As String, ByVal strTransType As String)
         lstBOM.RemoveAll(Function(x As InvBOM) x.strDocId = strDocId)
+        Dim intStart As Integer = lstBOM.Count
         lstBOM.AddRange(dal.GetItemBOM(dtpDocDate.Value, "", "", strDocId, strTransType, 0, GPCalcLPP, GPCalcInvLevel, strCustomerPricelist))
-        For i As Integer = 0 To lstBOM.Count - 1
+        For i As Integer = intStart To lstBOM.Count - 1
             lstBOM(i).strDocId = txtPTNumber.Text
             Dim binext As New InvBinExt
             binext.decIssueQty = lstBOM(i).decQty
@@ -181,10 +182,11 @@ Partial Public Class frmWHStockPick
 
         Using reader As SqlDataReader = sqlCmdGetInvPrice.ExecuteReader()
 
-            ' A part with no inventory record at this location, or with a null location, raises an
-            ' error instead of leaving the button in its earlier state.
+            ' A part with no inventory record at this location, or with a null location, cannot
+            ' load components, so the button is disabled.
             If Not reader.HasRows Then
-                Throw New InventoryNotFoundException("Part: " & flxSales.Item(flxSales.Row, 1))
+                btnLoadBOM.Enabled = False
+                Exit Sub
             End If
             reader.Read()
 
