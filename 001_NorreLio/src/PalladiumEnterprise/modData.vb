@@ -1212,7 +1212,7 @@ Public Class clSerialNumbers
                 Return InnerList.IndexOf(SerLot)
             End If
         Next
-        Return 0
+        Return -1
     End Function
 
 End Class
