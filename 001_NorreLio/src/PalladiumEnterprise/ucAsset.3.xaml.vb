@@ -414,8 +414,9 @@ Partial Public Class ucAsset
                         ' of March and a pick of the 20th gives the 1st of March, which is too
                         ' early. It becomes the 20th of April, then the 1st of April on re-entry.
                         If correctedDeprDate < dtpPurchaseDate.EditValue Then
-                            Dim nextMonth As Integer = CInt(IIf(newDeprDate.Month = 12, newDeprDate.Month, newDeprDate.Month + 1))
-                            CType(sender, DevExpress.Xpf.Editors.DateEdit).EditValue = New DateTime(newDeprDate.Year, nextMonth, Math.Min(newDeprDate.Day, DateTime.DaysInMonth(newDeprDate.Year, nextMonth)))
+                            Dim nextMonth As Integer = CInt(IIf(newDeprDate.Month = 12, 1, newDeprDate.Month + 1))
+                            Dim nextYear As Integer = CInt(IIf(newDeprDate.Month = 12, newDeprDate.Year + 1, newDeprDate.Year))
+                            CType(sender, DevExpress.Xpf.Editors.DateEdit).EditValue = New DateTime(nextYear, nextMonth, Math.Min(newDeprDate.Day, DateTime.DaysInMonth(nextYear, nextMonth)))
                         Else
                             ' Setting EditValue raises this handler again. Because the day is now
                             ' 1, that second pass changes nothing.
