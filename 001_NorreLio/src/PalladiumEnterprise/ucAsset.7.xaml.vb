@@ -139,8 +139,8 @@ Partial Public Class ucAsset
 
         objSFDiag = New SaveFileDialog()
 
-        ' The suggested file name is strName followed directly by strType.
-        strFileTypeHolder = objFile.strName + objFile.strType
+        ' The suggested file name is strName, followed by a dot and strType when a type is set.
+        strFileTypeHolder = If(objFile.strType <> "", objFile.strName + "." + objFile.strType, objFile.strName)
         ' With a known type, the first filter entry limits the list to that extension and the
         ' second still allows any file. With no type, only the catch-all filter is offered.
         If objFile.strType <> "" Then
