@@ -50,7 +50,9 @@ Partial Public Class ucAssetBuildingLocation
         ' it, OK and Cancel do nothing.
         If Not hwndSource Is Nothing Then
             Dim elemHost As System.Windows.Forms.Integration.ElementHost = TryCast(System.Windows.Forms.Control.FromChildHandle(hwndSource.Handle), System.Windows.Forms.Integration.ElementHost)
-            parentForm = TryCast(elemHost.Parent, System.Windows.Forms.Form)
+            If Not elemHost Is Nothing Then
+                parentForm = TryCast(elemHost.Parent, System.Windows.Forms.Form)
+            End If
         End If
         ' Sets the initial OK state, since TextChanged has not yet fired for any text already in
         ' the boxes.
