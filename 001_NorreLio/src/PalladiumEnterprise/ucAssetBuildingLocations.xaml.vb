@@ -58,7 +58,11 @@ Partial Public Class ucAssetBuildingLocations
 
                 dal.AssetLocationBuildings_Save(locationBuilding)
                 ' Other open forms are refreshed first, and then this grid reloads.
-                mSystemVariables.MainForm.RefreshAllForms()
+                Try
+                    mSystemVariables.MainForm.RefreshAllForms()
+                Catch exRefresh As Exception
+                    mSystemVariables.ErrorDialog.Show(exRefresh, parentForm, False)
+                End Try
                 RefreshForm()
 
             Catch ex As Exception
@@ -139,6 +143,7 @@ Partial Public Class ucAssetBuildingLocations
             dal.AssetLocationBuilding_Delete(locationBuilding.lngID.Value)
             mSystemVariables.MainForm.RefreshAllForms()
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             ' Runs on every path, including a declined confirmation and a refused delete, so the
             ' grid always reloads.
