@@ -39,7 +39,7 @@ Public Class ucAssetLocation
         Dim hwndSource As HwndSource = TryCast(PresentationSource.FromVisual(Me), HwndSource)
         If hwndSource IsNot Nothing Then
             Dim host As System.Windows.Forms.Integration.ElementHost = TryCast(System.Windows.Forms.Control.FromChildHandle(hwndSource.Handle), System.Windows.Forms.Integration.ElementHost)
-            parentForm = TryCast(host.Parent, System.Windows.Forms.Form)
+            If host IsNot Nothing Then parentForm = TryCast(host.Parent, System.Windows.Forms.Form)
         End If
 
         'Load the drop down combos
