@@ -120,6 +120,7 @@ Public Class ucAssetPicker
             mSystemVariables.MainForm.RefreshAllForms()
 
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
 
         Finally
             ' In Finally so the grid is reloaded whether or not the delete succeeded.
