@@ -85,7 +85,9 @@ Public Class ucAssetRepairs
             Dim decTotalAssetCost As Decimal = 0
             ' Zero and negative costs are left out of the total. Costs 40, 60 and 0 against a line
             ' Amount of 100 enable OK; 40 and 50 do not.
-            Dim assetFiltered = TryCast(Me.dgItems.ItemsSource, List(Of Global.Palladium.DAL.Asset)).FindAll(Function(x As Global.Palladium.DAL.Asset) x.AssetRepairCost > 0)
+            Dim assetSource = TryCast(Me.dgItems.ItemsSource, List(Of Global.Palladium.DAL.Asset))
+            If assetSource Is Nothing Then assetSource = New List(Of Global.Palladium.DAL.Asset)
+            Dim assetFiltered = assetSource.FindAll(Function(x As Global.Palladium.DAL.Asset) x.AssetRepairCost > 0)
             For Each asset As Global.Palladium.DAL.Asset In assetFiltered
                 assetRepair = New Global.Palladium.DAL.AssetRepair
                 decTotalAssetCost = decTotalAssetCost + asset.AssetRepairCost
@@ -336,6 +338,7 @@ Public Class ucAssetRepairs
                 Else
                     RefreshForm()
                 End If
+                Me.Validation()
                 ' Focus is moved into the grid so that leaving it later raises LostFocus and saves
                 ' the line's edits to the cache.
                 Me.dgItems.Focus()
