@@ -41,7 +41,7 @@ Public Class ucAssetType
 
         If src IsNot Nothing Then
             Dim elementHost As System.Windows.Forms.Integration.ElementHost = TryCast(Form.FromChildHandle(src.Handle), System.Windows.Forms.Integration.ElementHost)
-            parentForm = TryCast(elementHost.Parent, Form)
+            If elementHost IsNot Nothing Then parentForm = TryCast(elementHost.Parent, Form)
         End If
 
     End Sub
@@ -105,13 +105,13 @@ Public Class ucAssetType
 
             End If
 
-            ' Every call puts all five boxes back on "- None -", whatever intUpdateOnly is. Each
+            ' Every box that was loaded is put back on "- None -". Each
             ' change raises SelectionChanged, which clears that row's Update GL and NBV flags.
-            cboMethodOther1.SelectedIndex = 0
-            cboMethodOther2.SelectedIndex = 0
-            cboMethodOther3.SelectedIndex = 0
-            cboMethodOther4.SelectedIndex = 0
-            cboMethodOther5.SelectedIndex = 0
+            If intUpdateOnly = 0 Or intUpdateOnly = 1 Then cboMethodOther1.SelectedIndex = 0
+            If intUpdateOnly = 0 Or intUpdateOnly = 2 Then cboMethodOther2.SelectedIndex = 0
+            If intUpdateOnly = 0 Or intUpdateOnly = 3 Then cboMethodOther3.SelectedIndex = 0
+            If intUpdateOnly = 0 Or intUpdateOnly = 4 Then cboMethodOther4.SelectedIndex = 0
+            If intUpdateOnly = 0 Or intUpdateOnly = 5 Then cboMethodOther5.SelectedIndex = 0
 
         Catch ex As Exception
 
