@@ -29,7 +29,7 @@ Partial Public Class ucAssetTypes
         Dim source As HwndSource = TryCast(PresentationSource.FromVisual(Me), HwndSource)
         If source IsNot Nothing Then
             Dim eh As Forms.Integration.ElementHost = TryCast(System.Windows.Forms.Control.FromChildHandle(source.Handle), Forms.Integration.ElementHost)
-            parentForm = TryCast(eh.Parent, Form)
+            If eh IsNot Nothing Then parentForm = TryCast(eh.Parent, Form)
         End If
         RefreshForm()
 
@@ -105,27 +105,27 @@ Partial Public Class ucAssetTypes
                 AssetType.strDepreciationCode3 = Nothing
                 AssetType.strDepreciationCode4 = Nothing
                 AssetType.strDepreciationCode5 = Nothing
-                If CStr(frmAssetType.ucAssetType.cboMethodOther1.SelectedValue).Length > 0 Then
+                If Not String.IsNullOrEmpty(CStr(frmAssetType.ucAssetType.cboMethodOther1.SelectedValue)) Then
                     AssetType.strDepreciationCode1 = CStr(frmAssetType.ucAssetType.cboMethodOther1.SelectedValue)
                 End If
                 AssetType.blnUpdateGLCode1 = frmAssetType.ucAssetType.chkMethodOther1.IsChecked
                 AssetType.blnNBVDisplay1 = frmAssetType.ucAssetType.chkNBVDisplay1.IsChecked
-                If CStr(frmAssetType.ucAssetType.cboMethodOther2.SelectedValue).Length > 0 Then
+                If Not String.IsNullOrEmpty(CStr(frmAssetType.ucAssetType.cboMethodOther2.SelectedValue)) Then
                     AssetType.strDepreciationCode2 = CStr(frmAssetType.ucAssetType.cboMethodOther2.SelectedValue)
                 End If
                 AssetType.blnUpdateGLCode2 = frmAssetType.ucAssetType.chkMethodOther2.IsChecked
                 AssetType.blnNBVDisplay2 = frmAssetType.ucAssetType.chkNBVDisplay2.IsChecked
-                If CStr(frmAssetType.ucAssetType.cboMethodOther3.SelectedValue).Length > 0 Then
+                If Not String.IsNullOrEmpty(CStr(frmAssetType.ucAssetType.cboMethodOther3.SelectedValue)) Then
                     AssetType.strDepreciationCode3 = CStr(frmAssetType.ucAssetType.cboMethodOther3.SelectedValue)
                 End If
                 AssetType.blnUpdateGLCode3 = frmAssetType.ucAssetType.chkMethodOther3.IsChecked
                 AssetType.blnNBVDisplay3 = frmAssetType.ucAssetType.chkNBVDisplay3.IsChecked
-                If CStr(frmAssetType.ucAssetType.cboMethodOther4.SelectedValue).Length > 0 Then
+                If Not String.IsNullOrEmpty(CStr(frmAssetType.ucAssetType.cboMethodOther4.SelectedValue)) Then
                     AssetType.strDepreciationCode4 = CStr(frmAssetType.ucAssetType.cboMethodOther4.SelectedValue)
                 End If
                 AssetType.blnUpdateGLCode4 = frmAssetType.ucAssetType.chkMethodOther4.IsChecked
                 AssetType.blnNBVDisplay4 = frmAssetType.ucAssetType.chkNBVDisplay4.IsChecked
-                If CStr(frmAssetType.ucAssetType.cboMethodOther5.SelectedValue).Length > 0 Then
+                If Not String.IsNullOrEmpty(CStr(frmAssetType.ucAssetType.cboMethodOther5.SelectedValue)) Then
                     AssetType.strDepreciationCode5 = CStr(frmAssetType.ucAssetType.cboMethodOther5.SelectedValue)
                 End If
                 AssetType.blnUpdateGLCode5 = frmAssetType.ucAssetType.chkMethodOther5.IsChecked
@@ -203,11 +203,11 @@ Partial Public Class ucAssetTypes
                     AssetType.intAssetAccNo = Settings.mSysFunctions.GetAccountNumber(.txtAssetAccNo.Text)
                     AssetType.intRepairAccNo = Settings.mSysFunctions.GetAccountNumber(.txtRepairAccNo.Text)
                     AssetType.strProfitLossOnSaleAccNo = Settings.mSysFunctions.GetAccountNumber(.txtProfitLossOnSaleAccNo.Text)
-                    If CStr(.cboMethodOther1.SelectedValue).Length > 0 Then AssetType.strDepreciationCode1 = CStr(.cboMethodOther1.SelectedValue)
-                    If CStr(.cboMethodOther2.SelectedValue).Length > 0 Then AssetType.strDepreciationCode2 = CStr(.cboMethodOther2.SelectedValue)
-                    If CStr(.cboMethodOther3.SelectedValue).Length > 0 Then AssetType.strDepreciationCode3 = CStr(.cboMethodOther3.SelectedValue)
-                    If CStr(.cboMethodOther4.SelectedValue).Length > 0 Then AssetType.strDepreciationCode4 = CStr(.cboMethodOther4.SelectedValue)
-                    If CStr(.cboMethodOther5.SelectedValue).Length > 0 Then AssetType.strDepreciationCode5 = CStr(.cboMethodOther5.SelectedValue)
+                    If Not String.IsNullOrEmpty(CStr(.cboMethodOther1.SelectedValue)) Then AssetType.strDepreciationCode1 = CStr(.cboMethodOther1.SelectedValue)
+                    If Not String.IsNullOrEmpty(CStr(.cboMethodOther2.SelectedValue)) Then AssetType.strDepreciationCode2 = CStr(.cboMethodOther2.SelectedValue)
+                    If Not String.IsNullOrEmpty(CStr(.cboMethodOther3.SelectedValue)) Then AssetType.strDepreciationCode3 = CStr(.cboMethodOther3.SelectedValue)
+                    If Not String.IsNullOrEmpty(CStr(.cboMethodOther4.SelectedValue)) Then AssetType.strDepreciationCode4 = CStr(.cboMethodOther4.SelectedValue)
+                    If Not String.IsNullOrEmpty(CStr(.cboMethodOther5.SelectedValue)) Then AssetType.strDepreciationCode5 = CStr(.cboMethodOther5.SelectedValue)
                     AssetType.blnUpdateGLCode1 = .chkMethodOther1.IsChecked
                     AssetType.blnUpdateGLCode2 = .chkMethodOther2.IsChecked
                     AssetType.blnUpdateGLCode3 = .chkMethodOther3.IsChecked
@@ -247,7 +247,7 @@ Partial Public Class ucAssetTypes
             RefreshForm()
 
         Catch ex As Exception
-            Exit Sub
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             ' Finally also runs when the delete fails, so VPN mode refreshes the list a second
             ' time either way.
