@@ -187,6 +187,8 @@ Partial Public Class ucBankManager
             dt = CreateDataTable_StanbicBank(flex)
             Return dt
         Catch ex As Exception
+            MsgBox("An error occured when trying to import the file" & vbCrLf & ex.ToString())
+            blnInvalidFile = True
             Return Nothing
         End Try
     End Function
