@@ -292,9 +292,10 @@ Partial Public Class ucBankManager
         Dim excelFile As New FileInfo(strFile)
             Dim strSheet As String = ""
             strSheet = excelFile.Name.Substring(0, excelFile.Name.LastIndexOf("."))
-            Dim excelApplication As Microsoft.Office.Interop.Excel.Application
+            Dim excelApplication As Microsoft.Office.Interop.Excel.Application = Nothing
+            Dim excelPackage As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Try
             excelApplication = New Microsoft.Office.Interop.Excel.Application()
-            Dim excelPackage As Microsoft.Office.Interop.Excel.Workbook
             excelPackage = excelApplication.Workbooks.Open(strFile)
             Dim workSheet As Microsoft.Office.Interop.Excel.Range
             workSheet = CType(excelPackage.Sheets(strSheet), Microsoft.Office.Interop.Excel.Worksheet).UsedRange
@@ -369,12 +370,14 @@ Partial Public Class ucBankManager
                 End If
 
             Next
+        Finally
         Try
             ' Close and Quit failures are ignored.
-            excelPackage.Close()
-            excelApplication.Quit()
+            If excelPackage IsNot Nothing Then excelPackage.Close()
+            If excelApplication IsNot Nothing Then excelApplication.Quit()
         Catch ex As Exception
 
+        End Try
         End Try
     End Sub
 
