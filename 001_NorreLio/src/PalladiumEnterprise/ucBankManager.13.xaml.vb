@@ -30,7 +30,9 @@ Partial Public Class ucBankManager
         shtName = fileInfo.Name.Substring(0, fileInfo.Name.LastIndexOf("."))
 
         Dim app As New Excel.Application()
-        Dim wb As Excel.Workbook = app.Workbooks.Open(file)
+        Dim wb As Excel.Workbook = Nothing
+        Try
+        wb = app.Workbooks.Open(file)
         Dim ws As Excel.Worksheet = wb.Sheets(shtName)
         Dim rng As Excel.Range = ws.UsedRange
 
@@ -103,11 +105,11 @@ Partial Public Class ucBankManager
                         ' Debit is read before credit, so if both columns hold text the credit
                         ' column decides type and amount.
                         If rng.Cells(row, 4).Value.ToString.Trim.Length > 0 Then
-                            data(0) = "DEBIT"
-                            data(6) = "Payment"
                             ' Commas are removed and debits negated, e.g. "1,250.50" becomes
                             ' -1250.5. The conversion follows the current culture.
                             data(2) = rng.Cells(row, 4).Value.ToString.Replace(",", "") * -1
+                            data(0) = "DEBIT"
+                            data(6) = "Payment"
                         End If
 
                     Catch ex As Exception
@@ -146,13 +148,15 @@ Partial Public Class ucBankManager
             End Try
         Next
 
+        Finally
         Try
 
-            ' Excel is closed only when the loop finishes. The invalid-date Exit Sub returns
-            ' before this point.
-            wb.Close()
+            ' Excel is closed when the import ends, including after the invalid-date Exit Sub
+            ' or any error outside the per-row handlers.
+            If wb IsNot Nothing Then wb.Close()
             app.Quit()
         Catch ex As Exception
+        End Try
         End Try
     End Sub
 
@@ -163,7 +167,9 @@ Partial Public Class ucBankManager
         shtName = fileInfo.Name.Substring(0, fileInfo.Name.LastIndexOf("."))
 
         Dim app As New Excel.Application()
-        Dim wb As Excel.Workbook = app.Workbooks.Open(file)
+        Dim wb As Excel.Workbook = Nothing
+        Try
+        wb = app.Workbooks.Open(file)
         Dim ws As Excel.Worksheet = wb.Sheets(shtName)
         Dim rng As Excel.Range = ws.UsedRange
 
@@ -264,18 +270,20 @@ Partial Public Class ucBankManager
             End Try
         Next
 
+        Finally
         Try
 
-            wb.Close()
+            If wb IsNot Nothing Then wb.Close()
             app.Quit()
         Catch ex As Exception
+        End Try
         End Try
     End Sub
 
     Public Sub ImportExcel_Stanbic(ByVal file As String, ByVal dt As DataTable)
 
-        ' Any error not caught inside the loop ends the import silently, and rows added so far
-        ' stay in dt.
+        ' Any error not caught inside the loop ends the import with a message and marks the file
+        ' invalid, and rows added so far stay in dt.
         Try
 
             Dim liner As Integer = 1
@@ -364,6 +372,8 @@ Partial Public Class ucBankManager
                 liner += 1
             Next
         Catch ex As Exception
+            MsgBox("An error occured when trying to import the file" & vbCrLf & ex.ToString())
+            blnInvalidFile = True
         End Try
     End Sub
 
