@@ -70,7 +70,9 @@ Partial Public Class ucBankManager
                         row(2) = dr("DEBIT") * -1
                     End If
                 Catch ex As Exception
-
+                    System.Windows.MessageBox.Show("Invalid amount. Please check the DEBIT and CREDIT columns.", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+                    blnInvalidFile = True
+                    Exit Sub
                 End Try
 
                 Try
@@ -103,7 +105,9 @@ Partial Public Class ucBankManager
     Public Sub ImportExcelSX(ByVal file As String, ByVal dt As DataTable)
         Dim lineId As Integer = 1
         Dim app As New Excel.Application
-        Dim WB As Excel.Workbook = app.Workbooks.Open(file)
+        Dim WB As Excel.Workbook = Nothing
+        Try
+        WB = app.Workbooks.Open(file)
         Dim WS As Excel.Worksheet = WB.Sheets("Sheet1")
         Dim UsedRg As Excel.Range = WS.UsedRange
         Dim RowNum As Integer = UsedRg.Rows.Count
@@ -112,8 +116,8 @@ Partial Public Class ucBankManager
         For iRow As Integer = 2 To RowNum
             Dim csvRowMine As DataRow
             Try
-                mySplForm.lblStatus.Text = "Importing Statement Line ... " & lineId & " Of " & RowNum - 2
-                mySplForm.proStatusBar.Maximum = RowNum - 2
+                mySplForm.lblStatus.Text = "Importing Statement Line ... " & lineId & " Of " & RowNum - 1
+                mySplForm.proStatusBar.Maximum = RowNum - 1
                 mySplForm.proStatusBar.Value = lineId
             Catch ex As Exception
 
@@ -150,13 +154,15 @@ Partial Public Class ucBankManager
 
             lineId += 1
         Next
+        Finally
 
         ' Closing the workbook and quitting Excel is done last; failures here are ignored.
         Try
-            WB.Close()
+            If WB IsNot Nothing Then WB.Close()
             app.Quit()
         Catch ex As Exception
 
+        End Try
         End Try
 
     End Sub
