@@ -195,11 +195,12 @@ Partial Public Class ucBankManager
             Dim TaxCodes = (From row In dt Select row.Field(Of String)("TaxCode")).Distinct()
 
             ' Blank cells were never copied, so Nothing is dropped and each list holds distinct
-            ' values joined by commas. An empty list skips its database check below.
-            customerlist = String.Join(",", Customers.Where(Function(x) x IsNot Nothing))
-            VendorList = String.Join(",", Vendors.Where(Function(x) x IsNot Nothing))
-            glList = String.Join(",", Gl_Ns.Where(Function(x) x IsNot Nothing))
-            taxcodeList = String.Join(",", TaxCodes.Where(Function(x) x IsNot Nothing))
+            ' values joined by commas. A comma inside a value is sent as "@;@" and restored after
+            ' the split. An empty list skips its database check below.
+            customerlist = String.Join(",", Customers.Where(Function(x) x IsNot Nothing).Select(Function(x) x.Replace(",", "@;@")))
+            VendorList = String.Join(",", Vendors.Where(Function(x) x IsNot Nothing).Select(Function(x) x.Replace(",", "@;@")))
+            glList = String.Join(",", Gl_Ns.Where(Function(x) x IsNot Nothing).Select(Function(x) x.Replace(",", "@;@")))
+            taxcodeList = String.Join(",", TaxCodes.Where(Function(x) x IsNot Nothing).Select(Function(x) x.Replace(",", "@;@")))
 
             Dim strMsg As String = "Uploaded Bank Manager Batch document is Invalid." & Environment.NewLine & Environment.NewLine
             strMsg &= "The following Account Names Or Tax Codes are not available in the current Company." & Environment.NewLine & Environment.NewLine
@@ -209,7 +210,7 @@ Partial Public Class ucBankManager
             If String.IsNullOrWhiteSpace(customerlist) = False Then
                 Dim Custdt As New DataTable
                 ' Any listed name with no exact match in strCustName is returned and reported.
-                Dim daCustomer As New SqlClient.SqlDataAdapter("SELECT Data FROM dbo.Split(@list,',') AS result WHERE result.[Data] NOT IN (SELECT DISTINCT strCustName FROM tblCustomers)", cn)
+                Dim daCustomer As New SqlClient.SqlDataAdapter("SELECT Replace(Value,'@;@',',') AS Data FROM fnSplitStringAsTable(@list,',') AS result WHERE Replace(result.Value,'@;@',',') NOT IN (SELECT DISTINCT strCustName FROM tblCustomers)", cn)
                 daCustomer.SelectCommand.Parameters.AddWithValue("@list", customerlist)
                 daCustomer.Fill(Custdt)
 
@@ -224,7 +225,7 @@ Partial Public Class ucBankManager
             '----- Vendor Missing Info
             If String.IsNullOrWhiteSpace(VendorList) = False Then
                 Dim Venddt As New DataTable
-                Dim daVenders As New SqlClient.SqlDataAdapter("SELECT Data FROM dbo.Split(@list,',') AS result WHERE result.[Data] NOT IN (SELECT DISTINCT strVendName FROM tblVendors)", cn)
+                Dim daVenders As New SqlClient.SqlDataAdapter("SELECT Replace(Value,'@;@',',') AS Data FROM fnSplitStringAsTable(@list,',') AS result WHERE Replace(result.Value,'@;@',',') NOT IN (SELECT DISTINCT strVendName FROM tblVendors)", cn)
                 daVenders.SelectCommand.Parameters.AddWithValue("@list", VendorList)
                 daVenders.Fill(Venddt)
 
@@ -240,7 +241,7 @@ Partial Public Class ucBankManager
             If String.IsNullOrWhiteSpace(glList) = False Then
                 Dim Glcodedt As New DataTable
                 ' Account numbers are checked against intGLNumber in tblAccounts.
-                Dim daGlcode As New SqlClient.SqlDataAdapter("SELECT Data FROM dbo.Split(@list,',') AS result WHERE result.[Data] NOT IN (SELECT DISTINCT intGLNumber FROM tblAccounts)", cn)
+                Dim daGlcode As New SqlClient.SqlDataAdapter("SELECT Replace(Value,'@;@',',') AS Data FROM fnSplitStringAsTable(@list,',') AS result WHERE Replace(result.Value,'@;@',',') NOT IN (SELECT DISTINCT intGLNumber FROM tblAccounts)", cn)
                 daGlcode.SelectCommand.Parameters.AddWithValue("@list", glList)
                 daGlcode.Fill(Glcodedt)
 
@@ -255,7 +256,7 @@ Partial Public Class ucBankManager
             '----- Tax Code missing info
             If String.IsNullOrWhiteSpace(taxcodeList) = False Then
                 Dim TaxCodedt As New DataTable
-                Dim daTaxCode As New SqlClient.SqlDataAdapter("SELECT Data FROM dbo.Split(@list,',') AS result WHERE result.[Data] NOT IN (SELECT DISTINCT strTaxCode FROM tblTaxCodes)", cn)
+                Dim daTaxCode As New SqlClient.SqlDataAdapter("SELECT Replace(Value,'@;@',',') AS Data FROM fnSplitStringAsTable(@list,',') AS result WHERE Replace(result.Value,'@;@',',') NOT IN (SELECT DISTINCT strTaxCode FROM tblTaxCodes)", cn)
                 daTaxCode.SelectCommand.Parameters.AddWithValue("@list", taxcodeList)
                 daTaxCode.Fill(TaxCodedt)
 
@@ -279,11 +280,16 @@ Partial Public Class ucBankManager
     End Sub
 
     ''' <summary>
-    ''' Returns 0 when no layout has this name or the query fails, because any exception is
-    ''' swallowed. It relies on the connection already being open.
+    ''' Returns 0 when no layout has this name. If the query fails the exception is passed on
+    ''' to the caller. A closed connection is opened for the query and closed again.
     ''' </summary>
     Private Function GetImportFileType(ByVal BankLayoutName As String) As Integer
+        Dim blnOpened As Boolean = False
         Try
+            If cn.State <> ConnectionState.Open Then
+                cn.Open()
+                blnOpened = True
+            End If
             Dim query As New SqlClient.SqlCommand("Select ImportFileType from tblImportLayout where LayoutName = @layoutName", cn)
             query.CreateParameter()
             query.Parameters.Add(New SqlClient.SqlParameter("layoutName", BankLayoutName))
@@ -297,6 +303,9 @@ Partial Public Class ucBankManager
             End Using
             Return result
         Catch ex As Exception
+            Throw
+        Finally
+            If blnOpened Then cn.Close()
         End Try
     End Function
 #End Region
