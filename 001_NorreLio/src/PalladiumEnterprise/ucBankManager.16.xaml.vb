@@ -108,7 +108,7 @@ Partial Public Class ucBankManager
                     ' With a negative bank amount, an overshoot is a sum that falls below it, so
                     ' the comparison is reversed.
                     If dblAMT < nudReceiptAmt.Value Then
-                        bmAllocation.ReceiptAmount = bmRow.ReceiptAmtWHT + (dblTotalReceiptNotMe + nudDeposit.Value)
+                        bmAllocation.ReceiptAmount = bmRow.ReceiptAmtWHT - (dblTotalReceiptNotMe + nudDeposit.Value)
 
                     End If
                 End If
@@ -385,6 +385,9 @@ Partial Public Class ucBankManager
             blnUpdatingExchangeRate = False
 
         Catch ex As Exception
+        Finally
+            blnCalcCustExchange = False
+            blnUpdatingExchangeRate = False
         End Try
 
     End Sub
