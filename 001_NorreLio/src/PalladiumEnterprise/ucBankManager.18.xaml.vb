@@ -135,9 +135,9 @@ Partial Public Class ucBankManager
 
         Call BMViewEditing(rowBMSetup)
 
-        ' This runs after the Posted check and overwrites its Cancel value, so blnRecorded alone
-        ' decides whether the editor opens.
-        If blnRecorded Then
+        ' This runs after the Posted check and keeps its Cancel value, so the editor opens only
+        ' when the row is neither posted nor recorded.
+        If blnRecorded OrElse rowBMSetup.Posted = True Then
             e.Cancel = True
         Else
             e.Cancel = False
