@@ -123,8 +123,11 @@ Partial Public Class frmSalesDeliveryAdvice
                 ' built.
                 For Each rowCompany In DSPickingSlips.tblCompany
                     If Not IsDBNull(rowCompany("imgLogo")) Then
-                        Dim imgLogo As New Bitmap(New System.IO.MemoryStream(CType(rowCompany("imgLogo"), Byte())))
-                        rowCompany("imgLogo") = ConvertImage(imgLogo, 120, 120, 100, "")
+                        Using msLogo As New System.IO.MemoryStream(CType(rowCompany("imgLogo"), Byte()))
+                            Using imgLogo As New Bitmap(msLogo)
+                                rowCompany("imgLogo") = ConvertImage(imgLogo, 120, 120, 100, "")
+                            End Using
+                        End Using
                     End If
                 Next
             Catch
