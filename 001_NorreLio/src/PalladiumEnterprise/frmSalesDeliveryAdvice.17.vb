@@ -27,7 +27,7 @@ Partial Public Class frmSalesDeliveryAdvice
             Next
 
             If blnFillIt Then
-                Dim objOptFields As New frmOptDocLines(frmOptDocLines.LoadType.Sales, blnMandatory)
+                Using objOptFields As New frmOptDocLines(frmOptDocLines.LoadType.Sales, blnMandatory)
                 Dim rowMap As New System.Collections.Generic.List(Of Integer)
                 '---load data
                 For intRow = 1 To flxSales.Rows.Count - 1
@@ -219,6 +219,7 @@ Partial Public Class frmSalesDeliveryAdvice
                         End Try
                     End If
                 End If
+                End Using
             End If
         Catch exp As Exception
             ErrorDialog.Show(exp, Me)
