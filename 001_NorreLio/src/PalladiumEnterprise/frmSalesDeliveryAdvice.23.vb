@@ -197,7 +197,7 @@ Partial Public Class frmSalesDeliveryAdvice
     ''' <summary>
     ''' For each type 1 line, the issue quantities in listInvBinExtRowId, matched on column 0, must
     ''' add up to the quantity sold in column 4. A line with no bin rows sums to 0. The first
-    ''' mismatch shows a warning, and any exception also returns False.
+    ''' mismatch shows a warning, and any exception shows its message and also returns False.
     ''' </summary>
     Private Function CheckBinQtyandRowIds() As Boolean
         Try
@@ -219,6 +219,8 @@ Partial Public Class frmSalesDeliveryAdvice
             Next
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName,
+                   MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End Try
 
