@@ -253,8 +253,13 @@ Partial Public Class frmSalesDeliveryAdvice
 			blnExport = True
 		End If
 		intModule = 10
+		' Records whether this handler opened the connection. GetRevisionDetails selects a revision
+		' while a load still reads on the open connection, which must then stay open.
+		Dim blnOpen As Boolean = False
+		Try
 		If mSystemVariables.cn.State <> ConnectionState.Open Then
 			mSystemVariables.cn.Open()
+			blnOpen = True
 		End If
 		Dim CMD As New SqlClient.SqlCommand("SELECT intRevisionNumber FROM tblInvoiceDocREV WHERE strInvDocID = @SQDocID AND intModule = @intModule", mSystemVariables.cn)
 		CMD.Parameters.AddWithValue("@SQDocID", txtDocNumber.Text)
@@ -267,6 +272,15 @@ Partial Public Class frmSalesDeliveryAdvice
 
 			RS.Close()
 		End Using
+		Catch ex As Exception
+			mSystemVariables.ErrorDialog.Show(ex, Me, False)
+			Exit Sub
+		Finally
+			Try
+				If blnOpen AndAlso mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
+			Catch
+			End Try
+		End Try
 
 		Dim eCanRevise As Boolean
 		If cboDelMethods.Enabled = True Then
