@@ -133,7 +133,8 @@ Public Class frmSalesInterest
         If Len(strInvNotes) > 500 Then strInvNotes = Mid(strInvNotes, 1, 500)
     End Sub
     Private Sub cmdTax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTax.Click
-        With New frmTaxCodePicker
+        Using frmPicker As New frmTaxCodePicker
+        With frmPicker
             Try
                 Dim cmd As SqlClient.SqlCommand
                 If cn.State <> ConnectionState.Open Then cn.Open()
@@ -159,16 +160,19 @@ Public Class frmSalesInterest
                 txtTaxCode.Text = .lvwTaxCode.SelectedItems.Item(0).Text
             End If
         End With
+        End Using
     End Sub
 
     Private Sub cmdItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdItem.Click
-        With New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Service, "", "", False, "REGULAR", "", False, False, "", False, "")
+        Using frmPicker As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Service, "", "", False, "REGULAR", "", False, False, "", False, "")
+        With frmPicker
             .tssMultipleSelect.Visible = False
             .cboMultipleSelect.Visible = False
             If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 txtServiceItem.Text = .strPickedPart
             End If
         End With
+        End Using
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
@@ -388,13 +392,15 @@ Public Class frmSalesInterest
 
     Private Sub lvwRunTrans_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwRunTrans.DoubleClick
         Dim strTitle As String = Me.Text
-        With New frmSalesInterestView
+        Using frmView As New frmSalesInterestView
+        With frmView
             .Text = strTitle
             ' The first column is hidden at width 0 and holds the tracking ID that the detail view
             ' loads.
             .lngTrackID = CLng(lvwRunTrans.SelectedItems.Item(0).Text)
             .ShowDialog(Me)
         End With
+        End Using
     End Sub
 
     Private Sub cboType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboType.SelectedIndexChanged
