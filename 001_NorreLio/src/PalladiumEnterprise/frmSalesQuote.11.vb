@@ -69,7 +69,7 @@ Partial Public Class frmSalesQuote
 
                             Dim SQLGetPartDesc As New SqlCommand("SELECT strDesc FROM tblInvLoc WHERE strLocName = @SQstrLocName", cn)
                             SQLGetPartDesc.Parameters.AddWithValue("@SQstrLocName", CStr(flxSales(i, 2)))
-                            decItemQty = CDec(SQLGetPartSize.ExecuteScalar())
+                            strDesc = Convert.ToString(SQLGetPartDesc.ExecuteScalar())
 
                             Dim dtNewRow As DataRow
                             dtNewRow = dtContainers.Rows.Add()
@@ -174,7 +174,7 @@ Partial Public Class frmSalesQuote
 
                                 Dim SQLGetPartDesc As New SqlCommand("SELECT strDesc FROM tblInvLoc WHERE strLocName = @SQstrLocName", cn)
                                 SQLGetPartDesc.Parameters.AddWithValue("@SQstrLocName", CStr(flxSales(i, 2)))
-                                decItemQty = CDec(SQLGetPartSize.ExecuteScalar())
+                                strDesc = Convert.ToString(SQLGetPartDesc.ExecuteScalar())
 
                                 Dim dtNewRow As DataRow
                                 dtNewRow = dtContainers.Rows.Add()
@@ -390,8 +390,8 @@ Partial Public Class frmSalesQuote
                 End If
                 Return True
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
 
