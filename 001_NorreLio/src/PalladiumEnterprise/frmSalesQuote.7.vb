@@ -32,7 +32,7 @@ Partial Public Class frmSalesQuote
                 Dim dtcNextInvoice As New SqlCommand("SELECT ISNULL(MAX(lngInvNumber), 0) + 1 FROM tblLastIDs", cn)
                 Using drdNextInvoice As SqlDataReader = dtcNextInvoice.ExecuteReader
                     drdNextInvoice.Read()
-                    lngNextInvoiceNumber = drdNextInvoice.Item(0)
+                    lngNextInvoiceNumber = CLng(drdNextInvoice.Item(0)) + AddIncrement
                     drdNextInvoice.Close()
                 End Using
 
@@ -52,7 +52,7 @@ Partial Public Class frmSalesQuote
                 Dim dtcNextSO As New SqlCommand("SELECT ISNULL(MAX(lngSONumber), 0) + 1 FROM tblLastIDs", cn)
                 Using drdNextSO As SqlDataReader = dtcNextSO.ExecuteReader
                     drdNextSO.Read()
-                    lngNextSONumber = drdNextSO.Item(0)
+                    lngNextSONumber = CLng(drdNextSO.Item(0)) + AddIncrement
                     drdNextSO.Close()
                 End Using
                 Dim strNextDoc As String = ""
@@ -71,7 +71,7 @@ Partial Public Class frmSalesQuote
                 Dim dtcNextQuote As New SqlCommand("SELECT ISNULL(MAX(lngQuoteNumber), 0) + 1 FROM tblLastIDs", cn)
                 Using drdNextQuote As SqlDataReader = dtcNextQuote.ExecuteReader
                     drdNextQuote.Read()
-                    lngNextQuoteNumber = drdNextQuote.Item(0)
+                    lngNextQuoteNumber = CLng(drdNextQuote.Item(0)) + AddIncrement
                     drdNextQuote.Close()
                 End Using
 
@@ -351,7 +351,10 @@ Partial Public Class frmSalesQuote
         ' The default row carries DBNull as its Value and is always the first entry.
         dt.Rows.Add("<< Default >>", DBNull.Value)
 
-        If Len(txtCustNumber.Text) = 0 Then Exit Sub
+        If Len(txtCustNumber.Text) = 0 Then
+            cboDelLocations.DataSource = dt
+            Exit Sub
+        End If
 
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
