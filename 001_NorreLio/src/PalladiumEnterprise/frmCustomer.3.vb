@@ -472,6 +472,7 @@ Partial Public Class frmCustomer
             ' Cancelling the prompt or leaving any field outstanding keeps this form open.
             If frmMF.OutStandingMandatoryFields > 0 Or dlgResult = Windows.Forms.DialogResult.Cancel Then
                 e.Cancel = True
+                frmMF.Dispose()
                 Exit Sub
             Else
                 ' Values are copied back only on OK. Any other non-cancel result closes the form
@@ -492,6 +493,7 @@ Partial Public Class frmCustomer
                 End If
 
             End If
+            frmMF.Dispose()
         End If
     End Sub
 
