@@ -528,6 +528,7 @@ Partial Public Class frmCustomer
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
             ' If the list cannot be read, the picker is not shown.
+            frmTaxDefPicker.Dispose()
             Exit Sub
         Finally
             Try
@@ -536,11 +537,12 @@ Partial Public Class frmCustomer
             End Try
         End Try
 
-        If frmTaxDefPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If frmTaxDefPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then frmTaxDefPicker.Dispose() : Exit Sub
 
         ' OK is taken to mean the picker has at least one selected row; only the first one is
         ' added.
         Me.lstExempt.Items.Add(frmTaxDefPicker.lvwTaxDef.SelectedItems(0).Text)
+        frmTaxDefPicker.Dispose()
 
     End Sub
 
@@ -595,6 +597,7 @@ Partial Public Class frmCustomer
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me)
+            frmTaxDefPicker.Dispose()
             Exit Sub
         Finally
             Try
@@ -603,9 +606,10 @@ Partial Public Class frmCustomer
             End Try
         End Try
 
-        If frmTaxDefPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If frmTaxDefPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then frmTaxDefPicker.Dispose() : Exit Sub
 
         Me.lstWTExempt.Items.Add(frmTaxDefPicker.lvwTaxDef.SelectedItems(0).Text)
+        frmTaxDefPicker.Dispose()
 
     End Sub
 
