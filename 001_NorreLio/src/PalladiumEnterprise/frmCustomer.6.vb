@@ -292,7 +292,7 @@ Partial Public Class frmCustomer
     ''' returns "" when StartText is shorter than segment 1, and Nothing once an error has been
     ''' shown. With type "A" the text is the prefix and the counter is the last intCustNameSeg2Count
     ''' characters. Otherwise the text is the suffix and the counter is read from the first
-    ''' intCustNameSeg1Count characters.
+    ''' intCustNameSeg2Count characters.
     ''' </summary>
     Private Function GeneratedCustNumber(ByVal StartText As String) As String
         If StartText.Length < intCustNameSeg1Count Then Return ""
@@ -326,8 +326,8 @@ Partial Public Class frmCustomer
                             intNextDocNr = CInt(CStr(myReader(0)).Substring(CStr(myReader(0)).Length - intCustNameSeg2Count, intCustNameSeg2Count)) + 1
                         End If
                     Else
-                        If IsNumeric(CStr(myReader(0)).Substring(0, intCustNameSeg1Count)) Then
-                            intNextDocNr = CInt(CStr(myReader(0)).Substring(0, intCustNameSeg1Count)) + 1
+                        If IsNumeric(CStr(myReader(0)).Substring(0, intCustNameSeg2Count)) Then
+                            intNextDocNr = CInt(CStr(myReader(0)).Substring(0, intCustNameSeg2Count)) + 1
                         End If
                     End If
                 Loop
