@@ -62,6 +62,10 @@ Public Class frmCustomerPickerNew
 
     Friend blnCheckBoxSelect As Boolean = False           ''for checkbox select validation
     Dim iWorking As Boolean = False
+    ''' <summary>
+    ''' Error raised by the fetch thread, or Nothing when the last fetch succeeded.
+    ''' </summary>
+    Dim exFetch As Exception = Nothing
 
 #Region "Form Loading"
 
@@ -402,8 +406,9 @@ Public Class frmCustomerPickerNew
 
 
         Catch ex As Exception
-            ' Errors are appended to ErrorLog.log and swallowed, and a failure before the
-            ' assignments above leaves dt_Customer as it was.
+            ' Errors are kept for RefreshForm to show and are also appended to ErrorLog.log. A
+            ' failure before the assignments above leaves dt_Customer as it was.
+            exFetch = ex
             Try
                 IO.File.AppendAllText(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\\Obberen\\ErrorLog.log",
                                       DateTime.Now.ToString & " : " & ex.Message & " " & ex.StackTrace & " " & Environment.NewLine)
@@ -664,12 +669,16 @@ Public Class frmCustomerPickerNew
             ' False left from an earlier load. GetCustomerRecordsCmd lowers it after its own
             ' exception handler, so the loop ends even when the load fails.
             iWorking = True
+            exFetch = Nothing
             Application.DoEvents()
             th.SetApartmentState(ApartmentState.STA)
             th.Start()
             Do While iWorking
                 Thread.Sleep(20)
             Loop
+            If exFetch IsNot Nothing Then
+                Throw exFetch
+            End If
 
             ' While the Show Inactive button is hidden, rows flagged bitInActive are dropped
             ' before binding.
@@ -1220,11 +1229,12 @@ Public Class frmCustomerPickerNew
         If _isForeignCurrencyRevaluation Then
             Try
                 For i As Int32 = 0 To _pickercontrol.thisView.RowCount - 1
-                    ' Copies checkbox edits from the grid back into dt_Customer by position, which
-                    ' assumes view row i and table row i are the same customer. Any failure is
-                    ' ignored.
-                    If (dt_Customer.Rows(i)("bitSelect") <> _pickercontrol.thisView.GetRow(i)("bitSelect")) Then
-                        dt_Customer.Rows(i)("bitSelect") = _pickercontrol.thisView.GetRow(i)("bitSelect")
+                    ' Copies checkbox edits from the grid back into dt_Customer through the row's
+                    ' data source index, so sorting or filtering the grid keeps each edit on its own
+                    ' customer. Any failure is ignored.
+                    Dim intDataIndex As Integer = _pickercontrol.thisView.GetDataSourceRowIndex(i)
+                    If (dt_Customer.Rows(intDataIndex)("bitSelect") <> _pickercontrol.thisView.GetRow(i)("bitSelect")) Then
+                        dt_Customer.Rows(intDataIndex)("bitSelect") = _pickercontrol.thisView.GetRow(i)("bitSelect")
                     End If
                 Next
             Catch
