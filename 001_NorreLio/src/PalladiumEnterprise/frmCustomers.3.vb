@@ -363,11 +363,11 @@ start:
                     .cboTerms.SelectedIndex = .cboTerms.FindStringExact(dataRead.Item(36))
                     If dataRead.IsDBNull(37) = False Then
                         For intCnt As Integer = 1 To .cboDepartment.Items.Count - 1
-                            ' The department number is read back from the first four characters of
-                            ' the item text, which is built as number, space, description; "1001
+                            ' The department number is read back from the item text up to the first
+                            ' space; the text is built as number, space, description, and "1001
                             ' Workshop" gives 1001. Index 0 is "- None -" and is skipped, and when
                             ' no item matches, the selection is left as it was.
-                            If CInt(Mid(.cboDepartment.Items(intCnt), 1, 4)) = CInt(dataRead.Item(37)) Then .cboDepartment.SelectedIndex = intCnt
+                            If CInt(Split(CStr(.cboDepartment.Items(intCnt)), " ")(0)) = CInt(dataRead.Item(37)) Then .cboDepartment.SelectedIndex = intCnt
                         Next
                     Else
                         .cboDepartment.SelectedIndex = 0
@@ -1301,7 +1301,7 @@ start:
                 If frmCust.cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                     cmdCommand.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                 Else
-                    cmdCommand.Parameters.AddWithValue("@SQintDept", CInt(Mid(frmCust.cboDepartment.Text, 1, 4)))
+                    cmdCommand.Parameters.AddWithValue("@SQintDept", CInt(Split(frmCust.cboDepartment.Text, " ")(0)))
                 End If
                 ' Precedence: the home currency when multicurrency is off, else the currency read
                 ' at load when transactions exist, else the selected code.
@@ -1646,7 +1646,9 @@ start:
             Dim cmdCommand_F As New SqlClient.SqlCommand("DELETE FROM tblCustomerF WHERE strCustName = @SQstrCustName", cn, myTran)
             cmdCommand_F.Parameters.AddWithValue("@SQstrCustName", strAcct)
             cmdCommand_F.ExecuteNonQuery()
-
+            For Each oFileCust As clFile In frmCust.oFileList
+                oFileCust.strVendName = frmCust.txtCustNumber.Text
+            Next
 
             Dim dtFile As DataTable = ConvertToDataTable(frmCust.oFileList)
 
@@ -1802,9 +1804,9 @@ start:
                         cmdCommand31.Parameters.AddWithValue("@SQdecTotalF", dForeignAmount)
                         Dim dExchange As Decimal = 1
                         ' The rate is home per foreign unit, rounded to 6 places: home 1500.00
-                        ' over foreign 100.00 gives 15.000000. A zero home amount keeps the rate
+                        ' over foreign 100.00 gives 15.000000. A zero foreign amount keeps the rate
                         ' at 1.
-                        If dHomeAmount <> 0 Then dExchange = Math.Round(dHomeAmount / dForeignAmount, 6)
+                        If dForeignAmount <> 0 Then dExchange = Math.Round(dHomeAmount / dForeignAmount, 6)
                         cmdCommand31.Parameters.AddWithValue("@SQdecExchange", dExchange)
                     Else
                         cmdCommand31.Parameters.AddWithValue("@SQstrCurrency", PL_HomeCurrencyCode)
@@ -1818,7 +1820,7 @@ start:
                     If frmCust.cboDepartment.SelectedIndex = 0 Or PL_DepartmentsEnabled = False Then
                         cmdCommand31.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                     Else
-                        cmdCommand31.Parameters.AddWithValue("@SQintDept", CInt(Mid(frmCust.cboDepartment.Text, 1, 4)))
+                        cmdCommand31.Parameters.AddWithValue("@SQintDept", CInt(Split(frmCust.cboDepartment.Text, " ")(0)))
                     End If
                     cmdCommand31.Parameters.AddWithValue("@SQstrField1", "")
                     cmdCommand31.Parameters.AddWithValue("@SQstrField2", "")
@@ -1834,11 +1836,11 @@ start:
                     cmdCommand31.Parameters.AddWithValue("@SQstrField12", "")
                     If Not blnForeignHist Then
                         cmdCommand31.Parameters.AddWithValue("@SQstrSubFormated", oCurrencyFormat.FormatNumberToCurrency(dHomeAmount, frmCust.cboCurrencyCodes.Text))
-                        cmdCommand31.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(dHomeAmount, frmCust.cboCurrencyCodes.Text))
+                        cmdCommand31.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(0D, frmCust.cboCurrencyCodes.Text))
                         cmdCommand31.Parameters.AddWithValue("@SQstrTotFormatted", oCurrencyFormat.FormatNumberToCurrency(dHomeAmount, frmCust.cboCurrencyCodes.Text))
                     Else
                         cmdCommand31.Parameters.AddWithValue("@SQstrSubFormated", oCurrencyFormat.FormatNumberToCurrency(dForeignAmount, frmCust.cboCurrencyCodes.Text))
-                        cmdCommand31.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(dForeignAmount, frmCust.cboCurrencyCodes.Text))
+                        cmdCommand31.Parameters.AddWithValue("@SQstrVATFormatted", oCurrencyFormat.FormatNumberToCurrency(0D, frmCust.cboCurrencyCodes.Text))
                         cmdCommand31.Parameters.AddWithValue("@SQstrTotFormatted", oCurrencyFormat.FormatNumberToCurrency(dForeignAmount, frmCust.cboCurrencyCodes.Text))
                     End If
                     cmdCommand31.Parameters.AddWithValue("@SQstrDeliveryCostFormatted", oCurrencyFormat.FormatNumberToCurrency(0, frmCust.cboCurrencyCodes.Text))
@@ -1907,7 +1909,7 @@ start:
 
                     If blnForeignHist Then
                         Dim dExchange As Decimal = 1
-                        If dHomeAmount <> 0 Then dExchange = Math.Round(dHomeAmount / dForeignAmount, 6)
+                        If dForeignAmount <> 0 Then dExchange = Math.Round(dHomeAmount / dForeignAmount, 6)
 
                         cmd1.Parameters.AddWithValue("@SQdecInvAmountF", dForeignAmount)
                         cmd1.Parameters.AddWithValue("@SQstrCurrency", frmCust.cboCurrencyCodes.Text)
