@@ -319,10 +319,10 @@ TryAgain:
                 If blnARdefDept = True Then
                     'Get Current user default, UNLESS he has "AR DEFAULT FROM CO-OPs" checked, ELSE get Company Default
                     If mSystemVariables.PL_oCurrentUser.ARDefaultDepartment.Length > 0 Then
-                        ' Starts at 1 to skip "- None -". The number is read from the first four
-                        ' characters of the item text, so "1001 Sales" gives 1001.
+                        ' Starts at 1 to skip "- None -". The number is read from the item text
+                        ' up to the first space, so "1001 Sales" gives 1001.
                         For intCount = 1 To frmCust.cboDepartment.Items.Count - 1
-                            If CType(Mid(CStr(frmCust.cboDepartment.Items(intCount)), 1, 4), Integer) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then frmCust.cboDepartment.SelectedIndex = intCount
+                            If CType(Split(CStr(frmCust.cboDepartment.Items(intCount)), " ")(0), Integer) = CInt(mSystemVariables.PL_oCurrentUser.ARDefaultDepartment) Then frmCust.cboDepartment.SelectedIndex = intCount
                         Next
                     End If
                     frmCust.toolTip.SetToolTip(frmCust.gbxDepartments, "Default Department is Set to Assign by User")
@@ -804,9 +804,9 @@ AgainTop:
                 If frmCust.cboDepartment.SelectedIndex = 0 Or mSystemVariables.PL_DepartmentsEnabled = False Then
                     sqlCmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                 Else
-                    ' Same four-character read as the default lookup, so "1001 Sales" stores 1001.
+                    ' Same read as the default lookup, so "1001 Sales" stores 1001.
                     ' Index 0, or departments switched off, stores NULL.
-                    sqlCmd.Parameters.AddWithValue("@SQintDept", CType(Mid(frmCust.cboDepartment.Text, 1, 4), Integer))
+                    sqlCmd.Parameters.AddWithValue("@SQintDept", CType(Split(frmCust.cboDepartment.Text, " ")(0), Integer))
                 End If
 
                 '*** MULTICURRENCY TOUCHPOINTS START ***
@@ -1349,9 +1349,9 @@ AgainTop:
                         sqlCmd.Parameters.AddWithValue("@SQdecExchange", CType(1, Decimal))
                     Else
                         Dim decExch As Decimal = 1
-                        If decSalesAmount <> 0 Then
+                        If decSalesAmountF <> 0 Then
                             ' The rate is home amount per foreign unit, rounded to 6 places.
-                            ' 1500.00 home for 100.00 foreign gives 15.000000; a zero home amount
+                            ' 1500.00 home for 100.00 foreign gives 15.000000; a zero foreign amount
                             ' keeps the rate at 1.
                             decExch = Math.Round(decSalesAmount / decSalesAmountF, 6)
                         End If
@@ -1368,7 +1368,7 @@ AgainTop:
                     If frmCust.cboDepartment.SelectedIndex = 0 Or mSystemVariables.PL_DepartmentsEnabled = False Then
                         sqlCmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
                     Else
-                        sqlCmd.Parameters.AddWithValue("@SQintDept", CType(Mid(frmCust.cboDepartment.Text, 1, 4), Integer))
+                        sqlCmd.Parameters.AddWithValue("@SQintDept", CType(Split(frmCust.cboDepartment.Text, " ")(0), Integer))
                     End If
 
                     sqlCmd.Parameters.AddWithValue("@SQstrField1", CType("", String))
@@ -1386,11 +1386,11 @@ AgainTop:
 
                     If isForeign = False Then
                         sqlCmd.Parameters.AddWithValue("@SQstrSubFormated", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(decSalesAmount, frmCust.cboCurrencyCodes.Text), String))
-                        sqlCmd.Parameters.AddWithValue("@SQstrVATFormatted", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(decSalesAmount, frmCust.cboCurrencyCodes.Text), String))
+                        sqlCmd.Parameters.AddWithValue("@SQstrVATFormatted", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(0D, frmCust.cboCurrencyCodes.Text), String))
                         sqlCmd.Parameters.AddWithValue("@SQstrTotFormatted", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(decSalesAmount, frmCust.cboCurrencyCodes.Text), String))
                     Else
                         sqlCmd.Parameters.AddWithValue("@SQstrSubFormated", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(decSalesAmountF, frmCust.cboCurrencyCodes.Text), String))
-                        sqlCmd.Parameters.AddWithValue("@SQstrVATFormatted", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(decSalesAmountF, frmCust.cboCurrencyCodes.Text), String))
+                        sqlCmd.Parameters.AddWithValue("@SQstrVATFormatted", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(0D, frmCust.cboCurrencyCodes.Text), String))
                         sqlCmd.Parameters.AddWithValue("@SQstrTotFormatted", CType(mSystemVariables.oCurrencyFormat.FormatNumberToCurrency(decSalesAmountF, frmCust.cboCurrencyCodes.Text), String))
                     End If
 
@@ -1477,7 +1477,7 @@ AgainTop:
                         sqlCmd7.Parameters.AddWithValue("@SQdecExchange", CType(1, Decimal))
                     Else
                         Dim decExch As Decimal = 1
-                        If decSalesAmount <> 0 Then
+                        If decSalesAmountF <> 0 Then
                             ' Same rate as on the invoice document, so both rows agree.
                             decExch = Math.Round(decSalesAmount / decSalesAmountF, 6)
                         End If
