@@ -170,9 +170,9 @@ Public Class frmJournalEntryREPicker
                 Me.Close()
                 Exit Sub
             End If
-            For Each litem As ListViewItem In lvwJournalEntries.Items
-                ' CompareMethod.Text makes the name match ignore case. Only rows currently shown
-                ' in the list are checked.
+            For Each litem As ListViewItem In lvwJournalEntriesCopy.Items
+                ' CompareMethod.Text makes the name match ignore case. Every saved entry is
+                ' checked, including rows hidden by the search text or the posted filter.
                 If StrComp(litem.Text, txtName.Text, CompareMethod.Text) = 0 Then
                     If MessageBox.Show("Overwrite existing entry?", Application.ProductName, MessageBoxButtons.YesNo, _
                        MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -204,9 +204,14 @@ Public Class frmJournalEntryREPicker
 
     Private Sub txtName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtName.KeyPress
         ' The selection is cleared before the typed character is inserted. SelectedIndexChanged
-        ' then empties txtName, so the first keystroke after picking a row replaces the filled-in
-        ' name.
+        ' then empties txtName, so the text and caret are put back and a picked name can be
+        ' edited.
+        Dim intStart As Integer = Me.txtName.SelectionStart
+        Dim intLength As Integer = Me.txtName.SelectionLength
+        Dim strKeep As String = Me.txtName.Text
         Me.lvwJournalEntries.SelectedItems.Clear()
+        Me.txtName.Text = strKeep
+        Me.txtName.Select(intStart, intLength)
     End Sub
 
     Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
