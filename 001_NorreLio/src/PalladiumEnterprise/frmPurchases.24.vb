@@ -116,8 +116,11 @@ Partial Friend Class frmPurchases
                 ' their original bytes.
                 For Each oRow As DataRow In oInvDS.tblCompany
                     If Not IsDBNull(oRow.Item("imgLogo")) Then
-                        Dim oImg As Image = New System.Drawing.Bitmap(New System.IO.MemoryStream(DirectCast(oRow.Item("imgLogo"), Byte())))
-                        oRow.Item("imgLogo") = ImageHelper.ConvertImage(oImg, 120, 120, 100, "")
+                        Using msImg As New System.IO.MemoryStream(DirectCast(oRow.Item("imgLogo"), Byte()))
+                            Using oImg As Image = New System.Drawing.Bitmap(msImg)
+                                oRow.Item("imgLogo") = ImageHelper.ConvertImage(oImg, 120, 120, 100, "")
+                            End Using
+                        End Using
                     End If
                 Next
             Catch
@@ -130,26 +133,31 @@ Partial Friend Class frmPurchases
                 If oRow.Item("bitShowImage") = True And Not IsDBNull(oRow.Item("imgImage")) Then
                     ' Item images are converted only when the company option allows it. A failure
                     ' here is not caught locally and aborts the whole load.
-                    Dim oImg As Image = New System.Drawing.Bitmap(New System.IO.MemoryStream(DirectCast(oRow.Item("imgImage"), Byte())))
-                    oRow.Item("imgImage") = ImageHelper.ConvertImage(oImg, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                    Using msImg As New System.IO.MemoryStream(DirectCast(oRow.Item("imgImage"), Byte()))
+                        Using oImg As Image = New System.Drawing.Bitmap(msImg)
+                            oRow.Item("imgImage") = ImageHelper.ConvertImage(oImg, mSystemVariables.PL_ReportImageWidth, mSystemVariables.PL_ReportImageHeight, 100, "")
+                        End Using
+                    End Using
                 End If
 
                 'Extended Description (Document Item)
                 If Not IsDBNull(oRow.Item("strPartExtendedDesc")) Then
                     ' The rich edit control parses the stored HTML, and its Text property gives
                     ' the plain text used on the report.
-                    Dim oTextEdit As New DevExpress.XtraRichEdit.RichEditControl
-                    oTextEdit.HtmlText = oRow.Item("strPartExtendedDesc")
-                    oRow.Item("strPartExtendedDesc") = oTextEdit.Text
+                    Using oTextEdit As New DevExpress.XtraRichEdit.RichEditControl
+                        oTextEdit.HtmlText = oRow.Item("strPartExtendedDesc")
+                        oRow.Item("strPartExtendedDesc") = oTextEdit.Text
+                    End Using
                 End If
 
                 'Extended Description (Inventory)
                 If Not IsDBNull(oRow.Item("strExtendedDesc")) Then
                     ' strExtendedDesc holds the same strPartExtendedDesc value under an alias, so
                     ' it is converted separately from the column above.
-                    Dim oTextEdit As New DevExpress.XtraRichEdit.RichEditControl
-                    oTextEdit.HtmlText = oRow.Item("strExtendedDesc")
-                    oRow.Item("strExtendedDesc") = oTextEdit.Text
+                    Using oTextEdit As New DevExpress.XtraRichEdit.RichEditControl
+                        oTextEdit.HtmlText = oRow.Item("strExtendedDesc")
+                        oRow.Item("strExtendedDesc") = oTextEdit.Text
+                    End Using
                 End If
             Next
 
@@ -158,9 +166,10 @@ Partial Friend Class frmPurchases
                 ' This converts the extended description on the item master rows, separate from
                 ' the document line copies above.
                 If Not IsDBNull(oRow.Item("strExtendedDesc")) Then
-                    Dim oTextEdit As New DevExpress.XtraRichEdit.RichEditControl
-                    oTextEdit.HtmlText = oRow.Item("strExtendedDesc")
-                    oRow.Item("strExtendedDesc") = oTextEdit.Text
+                    Using oTextEdit As New DevExpress.XtraRichEdit.RichEditControl
+                        oTextEdit.HtmlText = oRow.Item("strExtendedDesc")
+                        oRow.Item("strExtendedDesc") = oTextEdit.Text
+                    End Using
                 End If
             Next
 
