@@ -323,9 +323,9 @@ Partial Friend Class frmPurchases
                 newRow.Item(10) = CStr(querymain.Rows(0)("TaxCode"))
                 newRow.Item(11) = Math.Round(CDec(querymain.Rows(0)("TaxAmount")), 2)
                 newRow.Item(12) = Math.Round(CDec(querymain.Rows(0)("LineTotal")), 2)
-                ' The removed line is shown in the revision one above the revision on its first
-                ' matching row, so that it lines up with the revision it was dropped from.
-                newRow.Item(13) = CInt(querymain.Rows(0)("RevisionNumber")) + 1
+                ' The removed line is shown in the revision one above the last revision recorded
+                ' as holding it (intArray), which is the revision that dropped it.
+                newRow.Item(13) = intArray(a) + 1
                 newRow.Item(14) = querymain.Rows(0)("uidTransactionFieldID")
                 ' True flags the line as removed in the report data.
                 newRow.Item(15) = True
