@@ -131,6 +131,8 @@ Partial Class frmPurchases
                     ErrorDialog.Show(eX, Me, False)
                     flxPurchases.Focus()
                     Exit Sub
+                Finally
+                    objControl.Dispose()
                 End Try
             End If
 
