@@ -64,6 +64,7 @@ Partial Friend Class frmPurchases
 
         ' The picker's date range is kept even on cancel, so the next picker reopens on the same
         ' range.
+        Try
         If mDocPicker.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
             'pass back the datetimepicker values,
             dtePickerStartDate = mDocPicker.dtpStart.Value
@@ -103,6 +104,9 @@ Partial Friend Class frmPurchases
                 LoadMultiplePORQsForConversion(MultiSQDoc)
             End If
         End If
+        Finally
+            mDocPicker.Dispose()
+        End Try
     End Sub
 
 #End Region
