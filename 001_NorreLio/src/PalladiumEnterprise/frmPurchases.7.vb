@@ -188,9 +188,8 @@ Partial Friend Class frmPurchases
             Dim iconUri As New Uri("pack://application:,,,/Resources/Document_Black_List.ico", UriKind.RelativeOrAbsolute)
             rptReport.Icon = System.Windows.Media.Imaging.BitmapFrame.Create(iconUri)
             rptReport.vvReport.LoadDocument(aReport)
-            rptReport.ShowDialog()
-
             AddHandler rptReport.Closed, AddressOf RptReportViewerClosed
+            rptReport.ShowDialog()
 
             ' When the viewer has closed, the hosting form is hidden with an OK result.
             If Not IsNothing(Me.ParentForm) Then
