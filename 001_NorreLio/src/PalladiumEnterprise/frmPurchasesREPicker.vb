@@ -202,9 +202,9 @@ Public Class frmPurchasesREPicker
 
             ' Check to see if an entry already exists with the desired
             ' name for the entry we are saving currently:
-            For Each lviFind As ListViewItem In lvwREEntries.Items
-                ' The comparison ignores case, and only rows currently shown in lvwREEntries are
-                ' checked, so rows hidden by the search text are not compared.
+            For Each lviFind As ListViewItem In lvwREEntriesCopy.Items
+                ' The comparison ignores case, and every saved entry is checked, including rows
+                ' hidden by the search text.
                 If StrComp(lviFind.Text, Me.txtName.Text, vbTextCompare) = 0 Then
                     ' Answering No leaves the dialog open so the name can be changed.
                     If MessageBox.Show("Overwrite existing entry?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -238,9 +238,14 @@ Public Class frmPurchasesREPicker
 
     Private Sub txtName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtName.KeyPress
         ' Clearing the selection raises SelectedIndexChanged, which empties txtName before the
-        ' typed character is inserted. Typing after picking an item therefore starts the name
-        ' afresh.
+        ' typed character is inserted, so the text and caret are put back and a picked name can
+        ' be edited.
+        Dim intStart As Integer = Me.txtName.SelectionStart
+        Dim intLength As Integer = Me.txtName.SelectionLength
+        Dim strKeep As String = Me.txtName.Text
         Me.lvwREEntries.SelectedItems.Clear()
+        Me.txtName.Text = strKeep
+        Me.txtName.Select(intStart, intLength)
     End Sub
 
     Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
