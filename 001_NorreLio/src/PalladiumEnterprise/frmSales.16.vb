@@ -54,7 +54,7 @@ Partial Public Class frmSales
         Dim decGetLineDollars As Decimal = 0
         Dim oFrm As New frmDeliveryCosts
         Try
-            For intResetGrid As Integer = 1 To oFrm.flxDeliveryCosts.Rows.Count - 1
+            For intResetGrid As Integer = oFrm.flxDeliveryCosts.Rows.Count - 1 To 1 Step -1
                 Try
                     oFrm.flxDeliveryCosts.Rows.Remove(intResetGrid)
                 Catch : End Try
@@ -232,12 +232,14 @@ Partial Public Class frmSales
                         newrow.Item(5) = strTaxCode
                     End If
                 Catch ex As Exception
-                    ' The connection is closed only when loading fails. Otherwise it is left open.
                     Try
                         If cn.State <> ConnectionState.Closed Then cn.Close()
                     Catch : End Try
                 End Try
             End If
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch : End Try
             Try
                 ' When recording is disabled, the dialog is view-only and OK cannot be pressed.
                 oFrm.btnOK.Enabled = btnRecord.Enabled
