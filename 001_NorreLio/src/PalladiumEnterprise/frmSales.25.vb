@@ -280,7 +280,7 @@ Partial Public Class frmSales
                         End If
                         MatrixVatValue = Math.Round((TotalTaxIncTax * (nudDiscountPerc.Value / 100)), 2) * -1
                         nudSubTotal.Value = LineSubTotalValue
-                        LineSubTotalValue += Math.Round((TotalSubTotalIncTax * (nudDiscountPerc.Value / 100)), 2) * -1
+                        LineSubTotalValue += MatrixDiscountValue
                         nudDiscount.Value = MatrixDiscountValue
                     Else
                         ' A 100% discount negates the amount exactly instead of rounding it, so
@@ -292,9 +292,9 @@ Partial Public Class frmSales
                         End If
                         MatrixVatValue = Math.Round((LineTaxValue * (nudDiscountPerc.Value / 100)), 2) * -1
                         nudSubTotal.Value = LineSubTotalValue
-                        ' The right side is evaluated before the assignment, so the discount is
-                        ' taken from the pre-discount subtotal. Example: 1000 at 10% leaves 900.
-                        LineSubTotalValue += Math.Round((LineSubTotalValue * (nudDiscountPerc.Value / 100)), 2) * -1
+                        ' The discount was taken from the pre-discount subtotal above. Example:
+                        ' 1000 at 10% leaves 900.
+                        LineSubTotalValue += MatrixDiscountValue
                         nudDiscount.Value = MatrixDiscountValue
                     End If
                 End If
