@@ -333,7 +333,7 @@ Partial Public Class frmSales
                     nudSubTotal.Value = decSubTotal
                     nudDiscount.Value = decDiscount
 
-                    decSubTotal = decSubTotal + (Math.Round(decSubTotal * (nudDiscountPerc.Value / 100), 2) * -1)
+                    decSubTotal = decSubTotal + decDiscount
                     ' Discount VAT is taken on all VAT, while the matrix branch uses only matrix
                     ' VAT.
                     decDiscVAT = Math.Round(decVAT * (nudDiscountPerc.Value / 100), 2) * -1
