@@ -442,15 +442,16 @@ Partial Public Class frmSales
                     If CBool(Me.flxSales.Item(i, col.DeliveryCostLine)) Then
                         If Convert = True Then
 
-                            Me.dtDeliveryCosts.Rows.Add()
+                            Dim oRow As DataRow = Me.dtDeliveryCosts.NewRow()
                             ' Stored as text in a string column; CBool still reads it back as
                             ' True.
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(0) = True
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(1) = Me.flxSales.Item(i, col.strPartNumber)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(2) = Me.flxSales.Item(i, col.strPartDescription)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(3) = Me.flxSales.Item(i, col.dblUnitPrice)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(4) = Me.flxSales.Item(i, col.strTaxCode)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(5) = Me.flxSales.Item(i, col.intBillingMethod)
+                            oRow.Item(0) = True
+                            oRow.Item(1) = Me.flxSales.Item(i, col.strPartNumber)
+                            oRow.Item(2) = Me.flxSales.Item(i, col.strPartDescription)
+                            oRow.Item(3) = Me.flxSales.Item(i, col.dblUnitPrice)
+                            oRow.Item(4) = Me.flxSales.Item(i, col.strTaxCode)
+                            oRow.Item(5) = Me.flxSales.Item(i, col.intBillingMethod)
+                            Me.dtDeliveryCosts.Rows.Add(oRow)
                         End If
                         Me.flxSales.Rows.Remove(i)
                     End If
@@ -486,13 +487,14 @@ Partial Public Class frmSales
                     If CBool(Me.flxSales.Item(i, col.DeliveryCostLine)) Then
                         If Convert = True Then
 
-                            Me.dtDeliveryCosts.Rows.Add()
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(0) = True
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(1) = Me.flxSales.Item(i, col.strPartNumber)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(2) = Me.flxSales.Item(i, col.strPartDescription)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(3) = Me.flxSales.Item(i, col.dblUnitPrice)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(4) = Me.flxSales.Item(i, col.strTaxCode)
-                            Me.dtDeliveryCosts.Rows(Me.dtDeliveryCosts.Rows.Count - 1).Item(5) = Me.flxSales.Item(i, col.intBillingMethod)
+                            Dim oRow As DataRow = Me.dtDeliveryCosts.NewRow()
+                            oRow.Item(0) = True
+                            oRow.Item(1) = Me.flxSales.Item(i, col.strPartNumber)
+                            oRow.Item(2) = Me.flxSales.Item(i, col.strPartDescription)
+                            oRow.Item(3) = Me.flxSales.Item(i, col.dblUnitPrice)
+                            oRow.Item(4) = Me.flxSales.Item(i, col.strTaxCode)
+                            oRow.Item(5) = Me.flxSales.Item(i, col.intBillingMethod)
+                            Me.dtDeliveryCosts.Rows.Add(oRow)
                         End If
                         Me.flxSales.Rows.Remove(i)
                     End If
