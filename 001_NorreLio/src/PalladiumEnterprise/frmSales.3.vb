@@ -381,8 +381,8 @@ Partial Public Class frmSales
 
                         ' When no earlier document matches, MAX returns NULL and converting DBNull
                         ' to String throws, so the Catch shows "No further documents" and the form
-                        ' is left uncleared. Any other failure in this block shows the same
-                        ' message.
+                        ' is left uncleared. Any other failure in this block is logged and its own
+                        ' message is shown.
                         Dim strDocNumber As String = cmd.ExecuteScalar
                         ClearForm(True, True)
                         ClearPartNumbers()
@@ -450,8 +450,11 @@ Partial Public Class frmSales
                     Global.Palladium.Controls.InteropHelper.LogError(ex)
 
                 End Try
-            Catch
+            Catch ex As InvalidCastException
                 MessageBox.Show("No further documents found for this " & PL_NameCustomer & ".", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Catch ex As Exception
+                Global.Palladium.Controls.InteropHelper.LogError(ex)
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Finally
                 Try
