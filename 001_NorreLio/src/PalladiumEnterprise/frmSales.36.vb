@@ -30,7 +30,7 @@ Partial Public Class frmSales
 
             If OptItems = False Then Exit Function
 
-            Dim OptDialog As New frmOptDocLines(frmOptDocLines.LoadType.Sales, blnMandatory)
+            Using OptDialog As New frmOptDocLines(frmOptDocLines.LoadType.Sales, blnMandatory)
             Dim rowMap As New System.Collections.Generic.List(Of Integer)
 
             For i As Integer = 1 To flxSales.Rows.Count - 1
@@ -216,6 +216,7 @@ Partial Public Class frmSales
                     End Try
                 End If
             End If
+            End Using
 
         Catch ex As Exception
             ErrorDialog.Show(ex, Me, False)
