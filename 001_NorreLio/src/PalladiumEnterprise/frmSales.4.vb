@@ -108,8 +108,11 @@ Namespace NorreLio.PalladiumEnterprise
                     Catch ex As Exception
                         Global.Palladium.Controls.InteropHelper.LogError(ex)
                     End Try
-                Catch
+                Catch ex As InvalidCastException
                     MessageBox.Show("No further documents found for this " & mSystemVariables.PL_NameCustomer & ".", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Catch ex As Exception
+                    Global.Palladium.Controls.InteropHelper.LogError(ex)
+                    MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
                     ' The shared connection is closed in all cases, including after an exception.
                     ' Errors from Close are swallowed so they cannot replace the message already
@@ -278,10 +281,13 @@ Namespace NorreLio.PalladiumEnterprise
                 Catch ex As Exception
                     Global.Palladium.Controls.InteropHelper.LogError(ex)
                 End Try
-            Catch
-                ' Every failure in the navigation block, including a NULL result, ends with this
-                ' message.
+            Catch ex As InvalidCastException
+                ' A NULL result (no earlier document) fails the conversion to String and ends
+                ' with this message. Any other error is logged and its own message is shown.
                 MessageBox.Show("No further documents found.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Catch ex As Exception
+                Global.Palladium.Controls.InteropHelper.LogError(ex)
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
                 Try
                     ' Close errors are swallowed so that cleanup cannot raise after the handler
