@@ -392,10 +392,11 @@ Partial Public Class frmSales
                             End If
                         End If
                         ' Reached after applying the dialog or when there was nothing to show. The
-                        ' on-fly path and any swallowed failure fall through and return False.
+                        ' on-fly path and any failure (shown here) fall through and return False.
                         Return True
 
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                 End If
             Catch ex As Exception
