@@ -75,6 +75,7 @@ Partial Public Class frmSales
             End If
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, System.Windows.Forms.Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End Try
     End Function
