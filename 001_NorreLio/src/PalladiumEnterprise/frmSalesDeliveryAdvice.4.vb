@@ -552,7 +552,7 @@ Partial Public Class frmSalesDeliveryAdvice
         ' If the form cannot be cleared, the picker is never shown.
         If ClearForm(False) = False Then Exit Sub
 
-        Dim frmNew As New frmSalesDocPicker(frmSalesDocPicker.TypeToFind.SalesOrders, dtePickerStartDate, dtePickerEndDate, True, False, True, "", False, "")
+        Using frmNew As New frmSalesDocPicker(frmSalesDocPicker.TypeToFind.SalesOrders, dtePickerStartDate, dtePickerEndDate, True, False, True, "", False, "")
 
         ' The picker dates are kept whether or not a document is chosen, so the next search reuses
         ' the same range.
@@ -565,6 +565,7 @@ Partial Public Class frmSalesDeliveryAdvice
             dtePickerEndDate = frmNew.dtpEnd.Value
             LoadDocumentForConversion(frmNew.strPickedDocNumber)
         End If
+        End Using
 
     End Sub
 
