@@ -110,8 +110,8 @@ Partial Public Class frmSalesImportExport
                 flxImportExportSerialLot.Rows(i).Height = -1
             Next
 
-            '' Check If Cols = 0
-            If flxImportExport.Cols.Count = 0 Then
+            '' Check If No Sheet Cols (col 0 is the inserted row counter)
+            If flxImportExport.Cols.Count <= 1 Then
                 ' This check covers only the invoice grid. The bin and serial/lot grids have their
                 ' own checks further down.
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
@@ -591,8 +591,8 @@ Partial Public Class frmSalesImportExport
 
 
             ''Bin Location Header
-            '' Check If Cols = 0
-            If flxImportExportBin.Cols.Count = 0 Then
+            '' Check If No Sheet Cols (col 0 is the inserted row counter)
+            If flxImportExportBin.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
 
@@ -617,8 +617,8 @@ Partial Public Class frmSalesImportExport
             End If
 
             ''Serial Lot Num Header
-            '' Check If Cols = 0
-            If flxImportExportSerialLot.Cols.Count = 0 Then
+            '' Check If No Sheet Cols (col 0 is the inserted row counter)
+            If flxImportExportSerialLot.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
 
