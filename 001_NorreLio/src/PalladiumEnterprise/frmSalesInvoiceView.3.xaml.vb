@@ -108,7 +108,7 @@ Partial Public Class frmSalesInvoiceView
                     txtTotal.Text = Math.Round(CDec(dr.Item(22)), 2).ToString("N")
                 End If
 
-                txtNotes.Text = dr.Item(12)
+                txtNotes.Text = Convert.ToString(dr.Item(12))
 
 
                 If Not dr.IsDBNull(16) Then
@@ -134,18 +134,18 @@ Partial Public Class frmSalesInvoiceView
                 End If
 
 
-                txtField1.Text = dr.Item(26)
-                txtField2.Text = dr.Item(27)
-                txtField3.Text = dr.Item(28)
-                txtField4.Text = dr.Item(29)
-                txtField5.Text = dr.Item(30)
-                txtField6.Text = dr.Item(31)
-                txtField7.Text = dr.Item(32)
-                txtField8.Text = dr.Item(33)
-                txtField9.Text = dr.Item(34)
-                txtField10.Text = dr.Item(35)
-                txtField11.Text = dr.Item(36)
-                txtField12.Text = dr.Item(37)
+                txtField1.Text = Convert.ToString(dr.Item(26))
+                txtField2.Text = Convert.ToString(dr.Item(27))
+                txtField3.Text = Convert.ToString(dr.Item(28))
+                txtField4.Text = Convert.ToString(dr.Item(29))
+                txtField5.Text = Convert.ToString(dr.Item(30))
+                txtField6.Text = Convert.ToString(dr.Item(31))
+                txtField7.Text = Convert.ToString(dr.Item(32))
+                txtField8.Text = Convert.ToString(dr.Item(33))
+                txtField9.Text = Convert.ToString(dr.Item(34))
+                txtField10.Text = Convert.ToString(dr.Item(35))
+                txtField11.Text = Convert.ToString(dr.Item(36))
+                txtField12.Text = Convert.ToString(dr.Item(37))
 
                 If Not dr.IsDBNull(41) Then
                     dtpField13.SelectedDate = dr.Item(41)
