@@ -76,10 +76,9 @@ Partial Public Class frmSalesQuote
         ' no row, ExecuteScalar gives Nothing, CBool turns that into False, and the typed price is
         ' kept.
         Dim blnSumComp As Boolean = CBool(cmdCheckSumComp.ExecuteScalar)
-        If blnSumComp Then
+        If blnSumComp AndAlso CDec(flxSales.Item(flxSales.Row, 4)) <> 0 Then
             ' Column 8 gets the unit price: the component total over the line quantity, so 150
-            ' over a quantity of 3 gives 50. A zero quantity in column 4 makes this division
-            ' throw.
+            ' over a quantity of 3 gives 50. A zero quantity in column 4 keeps the typed price.
             flxSales.Item(flxSales.Row, 8) = totalBOMPrice / CDec(flxSales.Item(flxSales.Row, 4))
             FlxAfterEdit(8, flxSales.Row, False)
         End If
