@@ -229,8 +229,8 @@ Partial Public Class frmUserMgr
             Using oReaderARDefDept As SqlDataReader = cmdARDefDept.ExecuteReader
 
                 While oReaderARDefDept.Read()
-                    ' The AR and AP lists get identical text, so the same four-character parse
-                    ' applies to both.
+                    ' The AR and AP lists get identical text, so the same parse up to the first
+                    ' space applies to both.
                     oUserEdit.cboARDefDept.Items.Add(CStr(oReaderARDefDept.Item(0)) & " " & CStr(oReaderARDefDept.Item(1)))
                     oUserEdit.cboAPDefDept.Items.Add(CStr(oReaderARDefDept.Item(0)) & " " & CStr(oReaderARDefDept.Item(1)))
                 End While
@@ -301,15 +301,15 @@ Partial Public Class frmUserMgr
                 If .cboARDefDept.SelectedIndex = 0 Then
                     oUser.ARDefaultDepartment = ""
                 Else
-                    ' The department number is taken from the first four characters of the
-                    ' "intDept strDesc" text built when the list was loaded. For example, "1000
+                    ' The department number is taken from the "intDept strDesc" text built when
+                    ' the list was loaded, up to the first space. For example, "1000
                     ' Sales" gives 1000.
-                    oUser.ARDefaultDepartment = CInt(Mid(.cboARDefDept.Text, 1, 4))
+                    oUser.ARDefaultDepartment = CInt(.cboARDefDept.Text.Split(" "c)(0))
                 End If
                 If .cboAPDefDept.SelectedIndex = 0 Then
                     oUser.APDefaultDepartment = ""
                 Else
-                    oUser.APDefaultDepartment = CInt(Mid(.cboAPDefDept.Text, 1, 4))
+                    oUser.APDefaultDepartment = CInt(.cboAPDefDept.Text.Split(" "c)(0))
                 End If
 
                 ' Add Security
