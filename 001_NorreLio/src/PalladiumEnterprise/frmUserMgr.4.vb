@@ -201,9 +201,8 @@ Partial Public Class frmUserMgr
             Using dtr4 As SqlDataReader = cmd4.ExecuteReader
                 Do While dtr4.Read
                     ' Each item is formatted as "intDept strDesc". The load at 357 and the save at
-                    ' 658 read the number back from the first four characters, so "1001 Sales"
-                    ' gives 1001. This depends on department numbers filling exactly four
-                    ' characters.
+                    ' 658 read the number back from the text up to the first space, so "1001 Sales"
+                    ' gives 1001.
                     frmUE.cboARDefDept.Items.Add(CStr(dtr4(0)) & " " & CStr(dtr4(1)))
                     frmUE.cboAPDefDept.Items.Add(CStr(dtr4(0)) & " " & CStr(dtr4(1)))
                 Loop
@@ -422,7 +421,7 @@ Partial Public Class frmUserMgr
                     For lngcounter As Integer = 1 To .cboARDefDept.Items.Count - 1
                         ' Starts at 1 so the "- None -" entry never reaches CInt. If more than one
                         ' entry matches, the last match is selected.
-                        If CInt(Mid(CStr(.cboARDefDept.Items.Item(lngcounter)), 1, 4)) = CInt(cuser.ARDefaultDepartment) Then .cboARDefDept.SelectedIndex = lngcounter
+                        If CInt(Split(CStr(.cboARDefDept.Items.Item(lngcounter)), " ")(0)) = CInt(cuser.ARDefaultDepartment) Then .cboARDefDept.SelectedIndex = lngcounter
                     Next
                 End If
 
@@ -430,7 +429,7 @@ Partial Public Class frmUserMgr
                     .cboAPDefDept.SelectedIndex = 0
                 Else
                     For lngcounter As Integer = 1 To .cboAPDefDept.Items.Count - 1
-                        If CInt(Mid(CStr(.cboAPDefDept.Items.Item(lngcounter)), 1, 4)) = CInt(cuser.APDefaultDepartment) Then .cboAPDefDept.SelectedIndex = lngcounter
+                        If CInt(Split(CStr(.cboAPDefDept.Items.Item(lngcounter)), " ")(0)) = CInt(cuser.APDefaultDepartment) Then .cboAPDefDept.SelectedIndex = lngcounter
                     Next
                 End If
 
@@ -739,9 +738,9 @@ Showeditform:
                 cuser.DefaultInvLocation = .cboLocation.Text
                 If .cboSalesPerson.SelectedIndex = 0 Then cuser.ARDefaultSalesPerson = "" Else cuser.ARDefaultSalesPerson = .cboSalesPerson.Text
                 ' Index 0 is "- None -" and is stored as an empty string. Any other entry is
-                ' stored as the number taken from its first four characters (see 161).
-                If .cboARDefDept.SelectedIndex = 0 Then cuser.ARDefaultDepartment = "" Else cuser.ARDefaultDepartment = CInt(Mid(.cboARDefDept.Text, 1, 4))
-                If .cboAPDefDept.SelectedIndex = 0 Then cuser.APDefaultDepartment = "" Else cuser.APDefaultDepartment = CInt(Mid(.cboAPDefDept.Text, 1, 4))
+                ' stored as the number taken from its text up to the first space (see 161).
+                If .cboARDefDept.SelectedIndex = 0 Then cuser.ARDefaultDepartment = "" Else cuser.ARDefaultDepartment = CInt(Split(.cboARDefDept.Text, " ")(0))
+                If .cboAPDefDept.SelectedIndex = 0 Then cuser.APDefaultDepartment = "" Else cuser.APDefaultDepartment = CInt(Split(.cboAPDefDept.Text, " ")(0))
 
                 SetorGetUserAccessRights(True, cuser, frmUE)
 
