@@ -196,7 +196,7 @@ Partial Public Class frmVendor
                 .Add("decQty", GetType(Decimal))
             End With
             Dim strURL As String = txtURLPrefix.Text & txtURLAddress.Text & "/AM_Get_BOM.Am" &
-                                   "?key=" & txtCustomerPassword.Text & "&AmUser=" & txtERPAccountNo.Text & "&AmPw=" & txtERPPassword.Text
+                                   "?key=" & System.Uri.EscapeDataString(txtCustomerPassword.Text) & "&AmUser=" & System.Uri.EscapeDataString(txtERPAccountNo.Text) & "&AmPw=" & System.Uri.EscapeDataString(txtERPPassword.Text)
             Using oReader As New IO.StreamReader(New System.Net.WebClient().OpenRead(strURL))
                 Dim strReply As String = oReader.ReadToEnd
                 If Not strReply.TrimStart.StartsWith("<") Then
