@@ -315,7 +315,7 @@ Partial Public Class frmVendor
             'Accountmate
             If cboERPSystem.SelectedIndex <> 3 Then
                 strURL = txtURLPrefix.Text & txtURLAddress.Text & "/AM_Get_Items.Am" &
-                                         "?key=" & txtCustomerPassword.Text & "&AmUser=" & txtERPAccountNo.Text & "&AmPw=" & txtERPPassword.Text
+                                         "?key=" & System.Uri.EscapeDataString(txtCustomerPassword.Text) & "&AmUser=" & System.Uri.EscapeDataString(txtERPAccountNo.Text) & "&AmPw=" & System.Uri.EscapeDataString(txtERPPassword.Text)
                 Dim oStream As Stream
                 Dim oReader As StreamReader
                 Dim oXMLRead As XmlTextReader
@@ -461,6 +461,7 @@ Partial Public Class frmVendor
                         ' Only then are the readers closed below.
                         Exit Do
                     Catch ex As Exception
+                        oReader.Close()
                         If bitFailure = True Then
                             ErrorDialog.Show(ex, Me)
                             Return Nothing
