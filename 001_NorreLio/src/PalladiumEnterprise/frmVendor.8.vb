@@ -67,6 +67,7 @@ Namespace NorreLio.PalladiumEnterprise
                 ErrorDialog.Show(ex, Me, False)
                 ' On a read error the picker is never shown. The Finally below still closes cn,
                 ' even if it was open before this handler ran.
+                frmTaxDefPicker.Dispose()
                 Exit Sub
             Finally
                 Try
@@ -79,6 +80,7 @@ Namespace NorreLio.PalladiumEnterprise
             If frmTaxDefPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 lstWTExempt.Items.Add(frmTaxDefPicker.lvwTaxDef.SelectedItems.Item(0).Text)
             End If
+            frmTaxDefPicker.Dispose()
 
         End Sub
 
