@@ -20,7 +20,7 @@ Partial Public Class frmVendor
         lvwContacts.Items.Clear()
         Dim cmd As New SqlCommand("SELECT c.lngID, c.strName, j.strJobTitle, c.strEmail, c.strTel, c.strFax, c.strCell " &
                                     "FROM tblVendorContacts as c " &
-                                    "INNER JOIN tblJobTitles as j ON c.intJobTitle = j.lngID " &
+                                    "LEFT JOIN tblJobTitles as j ON c.intJobTitle = j.lngID " &
                                     "WHERE c.strVendName = @SQstrVendName", cn)
         cmd.Parameters.AddWithValue("@SQstrVendName", IIf(blnIsNew, guidTempNumber, strVendNameInDB))
         Using Data As SqlDataReader = cmd.ExecuteReader
