@@ -666,13 +666,13 @@ nextVendor:
 
 				'load contacts
 				With objVendor
-					Dim sqlGetContacts As New SqlCommand("SELECT c.lngID, c.strName, j.strJobTitle, c.strEmail, c.strTel, c.strFax, c.strCell FROM tblVendorContacts as c INNER JOIN tblJobTitles as j ON c.intJobTitle = j.lngID WHERE c.strVendName = @SQstrVendName", cn)
+					Dim sqlGetContacts As New SqlCommand("SELECT c.lngID, c.strName, ISNULL(j.strJobTitle, ''), c.strEmail, c.strTel, c.strFax, c.strCell FROM tblVendorContacts as c LEFT JOIN tblJobTitles as j ON c.intJobTitle = j.lngID WHERE c.strVendName = @SQstrVendName", cn)
 					sqlGetContacts.Parameters.AddWithValue("@SQstrVendName", VendName)
 					Using drGetContacts As SqlDataReader = sqlGetContacts.ExecuteReader
 						Do While drGetContacts.Read
 
-							' The first column holds the contact lngID. Because of the INNER JOIN,
-							' a contact whose job title row is missing is not listed.
+							' The first column holds the contact lngID. A contact whose job title
+							' row is missing (saved as 0) is listed with an empty job title.
 							Dim lvwGroup As New ListViewItem(drGetContacts.Item(0).ToString)
 
 							With lvwGroup.SubItems
