@@ -497,6 +497,8 @@ Public Class frmWHContainersPrint
             For Each itmX As ListViewItem In lvwPrintBatch.CheckedItems
 
                 Dim rptGeneric As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+                Dim ViewReport As frmCrystalViewerCR = Nothing
+                Try
                 rptGeneric.Load(strRptPath, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
                 Dim dsReport As New dsManifest
 
@@ -631,7 +633,7 @@ Public Class frmWHContainersPrint
                 End Using
 
                 'Preview
-                Dim ViewReport As New frmCrystalViewerCR(rptGeneric, Nothing)
+                ViewReport = New frmCrystalViewerCR(rptGeneric, Nothing)
                 ViewReport.Text = Me.Text & " " & itmX.Text
                 ViewReport.cvrReportView.ReportSource = rptGeneric
                 ViewReport.ShowDialog(Me)
@@ -654,16 +656,20 @@ Public Class frmWHContainersPrint
                     End Try
                 End If
 
+                Finally
                 'Close PDF
                 Try
                     If rptGeneric IsNot Nothing Then
                         rptGeneric.Close()
                     End If
-                    ViewReport.cvrReportView.Dispose()
-                    ViewReport.Dispose()
+                    If ViewReport IsNot Nothing Then
+                        ViewReport.cvrReportView.Dispose()
+                        ViewReport.Dispose()
+                    End If
                     GC.WaitForPendingFinalizers()
                     GC.Collect() 'Fix strange .net issue
                 Catch
+                End Try
                 End Try
 
             Next itmX
@@ -757,6 +763,7 @@ Public Class frmWHContainersPrint
             For Each itmX As ListViewItem In lvwPrintBatch.CheckedItems
 
                 Dim rptGeneric As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
+                Try
                 rptGeneric.Load(strRptPath, CrystalDecisions.Shared.OpenReportMethod.OpenReportByTempCopy)
                 Dim dsReport As New dsManifest
 
@@ -900,6 +907,7 @@ Public Class frmWHContainersPrint
                 ' first. With no customer row, Rows(0) throws and stops the loop.
                 sqCustEmail.SendMail(CStr(dsReport.Tables("tblCustomers").Rows(0).Item(9)), "Manifest " & itmX.Text & " from " & mSysVariables.PL_CurrentCompanyName, frmSets.WarehouseEmailMF, strPDFPath, Nothing, Nothing, False)
 
+                Finally
                 'Close PDF
                 Try
                     If rptGeneric IsNot Nothing Then
@@ -908,6 +916,7 @@ Public Class frmWHContainersPrint
                     GC.WaitForPendingFinalizers()
                     GC.Collect() 'Fix strange .net issue
                 Catch
+                End Try
                 End Try
 
                 'Mark Order as Emailed
