@@ -133,11 +133,11 @@ Partial Public Class frmWHDelivery
                             ' Single quotes in the item code are doubled so they do not end the
                             ' filter string early.
                             If String.IsNullOrEmpty(ItemCode) Then
-                                rows = dtRatesServices.Select("strPartNumber = '" & ItemCode & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod) & "' AND strTaxCode = '" & TaxCode & "'")
+                                rows = dtRatesServices.Select("strPartNumber = '" & ItemCode & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod) & "' AND strTaxCode = '" & If(TaxCode, "").Replace("'", "''") & "'")
                             Else
                                 ' This filter leaves out decMinCharge, so rows under every min
                                 ' charge for this item, method and tax code are removed.
-                                rows = dtRatesServices.Select("strPartNumber = '" & ItemCode.Replace("'", "''") & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod) & "' AND strTaxCode = '" & TaxCode & "'")
+                                rows = dtRatesServices.Select("strPartNumber = '" & ItemCode.Replace("'", "''") & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod) & "' AND strTaxCode = '" & If(TaxCode, "").Replace("'", "''") & "'")
                             End If
 
                             ' Select returns an array, so removing rows from the table inside this
@@ -232,9 +232,9 @@ Partial Public Class frmWHDelivery
         dtRows = dtRatesServices.Copy
         dtRows.Rows.Clear()
         If String.IsNullOrEmpty(ItemCode) Then
-            rows = dtRatesServices.Select("strPartNumber = '" & ItemCode & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod).ToString & "' AND  decMinCharge = '" & flxRatesServices.Rows(intRow).Item(6) & "' AND strTaxCode = '" & TaxCode & "'")
+            rows = dtRatesServices.Select("strPartNumber = '" & ItemCode & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod).ToString & "' AND  decMinCharge = '" & flxRatesServices.Rows(intRow).Item(6) & "' AND strTaxCode = '" & If(TaxCode, "").Replace("'", "''") & "'")
         Else
-            rows = dtRatesServices.Select("strPartNumber = '" & ItemCode.Replace("'", "''") & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod).ToString & "' AND  decMinCharge = '" & flxRatesServices.Rows(intRow).Item(6) & "' AND strTaxCode = '" & TaxCode & "'")
+            rows = dtRatesServices.Select("strPartNumber = '" & ItemCode.Replace("'", "''") & "' AND intBillingMethod = '" & BillingMethodNameToIndex(BillingMethod).ToString & "' AND  decMinCharge = '" & flxRatesServices.Rows(intRow).Item(6) & "' AND strTaxCode = '" & If(TaxCode, "").Replace("'", "''") & "'")
         End If
 
         ' Select returns an array, so removing rows while looping over it is allowed.
