@@ -326,11 +326,10 @@ Public Class frmWHPickTickets
             If cboDelMethods.SelectedIndex > 0 Then
                 ' Each status branch leaves the "AND (" before strOrdDocID open, and this clause
                 ' or the bare ")" below closes it. Any condition added before this point must keep
-                ' exactly that one parenthesis unmatched. The delivery method is matched with
-                ' wildcards on both sides, so a code contained in a longer code also matches those
-                ' orders.
-                cmdSalesOrd.CommandText &= " AND (tblOrderDoc.strDelMethodCode LIKE @SQstrDelMethodCode))"
-                cmdSalesOrd.Parameters.AddWithValue("@SQstrDelMethodCode", "%" & cboDelMethods.Text & "%")
+                ' exactly that one parenthesis unmatched. Only the selected delivery code
+                ' matches.
+                cmdSalesOrd.CommandText &= " AND (tblOrderDoc.strDelMethodCode = @SQstrDelMethodCode))"
+                cmdSalesOrd.Parameters.AddWithValue("@SQstrDelMethodCode", cboDelMethods.Text)
             Else
                 cmdSalesOrd.CommandText &= ")"
             End If
