@@ -186,9 +186,9 @@ Partial Public Class frmWHReceiving
 
             Dim strURL As String = ""
             strURL = "http://" & strIP & "/AM_Process_grv.Am" & _
-                    "?key=" & strCustPassword & _
-                    "&AmUser=" & strERPPartNumber & _
-                    "&AmPw=" & strERPPassword
+                    "?key=" & Uri.EscapeDataString(strCustPassword) & _
+                    "&AmUser=" & Uri.EscapeDataString(strERPPartNumber) & _
+                    "&AmPw=" & Uri.EscapeDataString(strERPPassword)
 
             Try
                 progressDialog.proStatusBar.Value = 0
