@@ -628,10 +628,9 @@ RETRY_CONNECTION:
                     Dim intSerialQty = CInt(flxSales.Item(rItem, 10))
                     Dim dtSerial As New SqlClient.SqlCommand("SELECT tblPickTicketsDTSerial.*, CASE WHEN tblPickTicketsDTSerial.intSerialLotType = 0 THEN ISNULL(tblInvSerialExt.bitDimensionExist,0) ELSE 0 END, CASE WHEN tblPickTicketsDTSerial.intSerialLotType = 0 THEN ISNULL(tblInvSerialExt.strDimension,'') ELSE '' END, (SELECT strBinCode From tblInvLocBin WHERE lngID=tblPickTicketsDTSerial.lngBinID) As strBinCode, tblPickTicketsDT.strPartNumber, CASE WHEN intSerialLotType = 0 THEN ISNULL((SELECT CAST(tblInvSerialExt.intStatus AS CHAR(1)) + tblInvSerialExt.strDocID FROM tblInvSerialExt WHERE tblInvSerialExt.strPartNumber = tblPickTicketsDT.strPartNumber AND tblInvSerialExt.strSerialNumber = tblPickTicketsDTSerial.strSerialNumber ), '') ELSE '' END FROM tblPickTicketsDT INNER JOIN tblPickTicketsDTSerial ON tblPickTicketsDT.strPkTkDocID = tblPickTicketsDTSerial.strPkTkDocID AND tblPickTicketsDT.intLineNo = tblPickTicketsDTSerial.intLineNo LEFT JOIN tblInvSerialExt ON tblPickTicketsDT.strPartNumber = tblInvSerialExt.strPartNumber AND tblPickTicketsDTSerial.strSerialNumber = tblInvSerialExt.strSerialNumber WHERE tblPickTicketsDTSerial.strPkTkDocID = @SQDocNumber AND tblPickTicketsDTSerial.intLineNo = @SQLineNo ORDER BY tblPickTicketsDTSerial.lngID", cn)
                     dtSerial.Parameters.AddWithValue("@SQDocNumber", txtPTNumber.Text)
-                    ' The reload matches tblPickTicketsDTSerial.intLineNo against the grid row
-                    ' index. Serial rows are saved with the line number from column 0, so this
-                    ' assumes row R holds line number R.
-                    dtSerial.Parameters.AddWithValue("@SQLineNo", rItem)
+                    ' The reload matches tblPickTicketsDTSerial.intLineNo against the line
+                    ' number in column 0, the number the serial rows were saved with.
+                    dtSerial.Parameters.AddWithValue("@SQLineNo", CInt(flxSales.Item(rItem, 0)))
                     oSerialNumbers = New clSerialNumbers
                     Using rdr As SqlClient.SqlDataReader = dtSerial.ExecuteReader
                         Do While rdr.Read
