@@ -33,7 +33,9 @@ Partial Public Class ucAssetBuildingLocations
 
         If Not hwndSource Is Nothing Then
             Dim elemHost As System.Windows.Forms.Integration.ElementHost = TryCast(System.Windows.Forms.Control.FromChildHandle(hwndSource.Handle), System.Windows.Forms.Integration.ElementHost)
-            parentForm = TryCast(elemHost.Parent, System.Windows.Forms.Form)
+            If Not elemHost Is Nothing Then
+                parentForm = TryCast(elemHost.Parent, System.Windows.Forms.Form)
+            End If
         End If
         ' Column headers use the same configurable labels as the entry dialog.
         Me.dgItems.Columns("strBuildingName").Header = mSystemVariables.PL_AssetLocationLabel1
