@@ -25,7 +25,9 @@ Partial Public Class ucBankManager
         ' a sheet "May".
         SheetName = info.Name.Substring(0, info.Name.LastIndexOf("."))
         Dim xlApp As New Excel.Application
-        Dim oWB As Excel.Workbook = xlApp.Workbooks.Open(strFile)
+        Dim oWB As Excel.Workbook = Nothing
+        Try
+        oWB = xlApp.Workbooks.Open(strFile)
         Dim oSheet As Excel.Worksheet = oWB.Sheets(SheetName)
         Dim range As Excel.Range = oSheet.UsedRange
         Dim arrData(7) As String
@@ -104,12 +106,14 @@ Partial Public Class ucBankManager
             End If
 
         Next
+        Finally
         ' Close the workbook and quit Excel even if closing fails partway, so no Excel process
-        ' stays open after a finished loop.
+        ' stays open, also after the invalid-date Exit Sub or an error outside the row handlers.
         Try
-            oWB.Close()
+            If oWB IsNot Nothing Then oWB.Close()
             xlApp.Quit()
         Catch ex As Exception
+        End Try
         End Try
     End Sub
     ''' <summary>
