@@ -160,7 +160,9 @@ Partial Public Class ucBankManager
         sheet = filename.Name.Substring(0, filename.Name.LastIndexOf("."))
 
         Dim excel As New Microsoft.Office.Interop.Excel.ApplicationClass
-        Dim workBook As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(strFile)
+        Dim workBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Try
+        workBook = excel.Workbooks.Open(strFile)
         Dim xlRange As Microsoft.Office.Interop.Excel.Range = CType(workBook.Sheets(sheet), Microsoft.Office.Interop.Excel.Worksheet).UsedRange
 
         Dim newrow(7) As String '0 account Type, 1 transaction Date, 2 transaction amount , 3 tranid number, 4 transaction description, 5 cheque number, 6 type of transaction (inv)
@@ -232,15 +234,17 @@ Partial Public Class ucBankManager
             Next
         Next
 
+        Finally
         ' Close or Quit failures are ignored, so rows already added to dt stand.
         Try
-            workBook.Close()
+            If workBook IsNot Nothing Then workBook.Close()
             excel.Quit()
 
         Catch ex As Exception
 
         Finally
 
+        End Try
         End Try
 
 
@@ -259,7 +263,9 @@ Partial Public Class ucBankManager
         sheet = fileName.Name.Substring(0, fileName.Name.LastIndexOf("."))
 
         Dim excel As New Microsoft.Office.Interop.Excel.ApplicationClass
-        Dim workBook As Microsoft.Office.Interop.Excel.Workbook = excel.Workbooks.Open(strFile)
+        Dim workBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Try
+        workBook = excel.Workbooks.Open(strFile)
         Dim xlRange As Microsoft.Office.Interop.Excel.Range = CType(workBook.Sheets(sheet), Microsoft.Office.Interop.Excel.Worksheet).UsedRange
 
         Dim newrow(7) As String '0 account Type, 1 transaction Date, 2 transaction amount , 3 tranid number, 4 transaction description, 5 cheque number, 6 type of transaction (inv)
@@ -331,13 +337,15 @@ Partial Public Class ucBankManager
 
 
         Next
+        Finally
         Try
-            workBook.Close()
+            If workBook IsNot Nothing Then workBook.Close()
             excel.Quit()
         Catch ex As Exception
 
         Finally
 
+        End Try
         End Try
 
     End Sub
