@@ -89,9 +89,10 @@ Public Class ucDisposalMethodPicker
 
             mSystemVariables.MainForm.RefreshAllForms()
         Catch ex As Exception
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
-            ' The grid reloads on every exit path, including the No answer and the in-use message.
-            ' Errors here show no dialog.
+            ' The grid reloads on every exit path, including the No answer, the in-use message
+            ' and a failed delete.
             RefreshForm()
         End Try
 
