@@ -349,10 +349,10 @@ nextVendor:
 						.cboTerms.SelectedIndex = .cboTerms.FindStringExact(dr.Item(34))
 						If Not dr.IsDBNull(35) Then
 							For DeptCount = 1 To (.cboDepartment.Items.Count - 1)
-								' The department number is parsed from the first four characters
-								' of the item text. For example, "1000 Sales" gives 1000. 959 and
+								' The department number is parsed from the item text up to the
+								' first space. For example, "1000 Sales" gives 1000. 959 and
 								' 1212 parse it the same way on save.
-								If CType(Mid(.cboDepartment.Items(DeptCount), 1, 4), Integer) = CType(dr.Item(35), Integer) Then
+								If CType(Split(CStr(.cboDepartment.Items(DeptCount)), " ")(0), Integer) = CType(dr.Item(35), Integer) Then
 									.cboDepartment.SelectedIndex = DeptCount
 								End If
 							Next
@@ -1061,7 +1061,7 @@ ReOpen1:
 					If objVendor.cboDepartment.SelectedIndex = 0 Or Not PL_DepartmentsEnabled Then
 						cmd.Parameters.AddWithValue("@SQintDept", DBNull.Value)
 					Else
-						cmd.Parameters.AddWithValue("@SQintDept", CType(Mid(objVendor.cboDepartment.Text, 1, 4), Integer))
+						cmd.Parameters.AddWithValue("@SQintDept", CType(Split(objVendor.cboDepartment.Text, " ")(0), Integer))
 					End If
 
 					' With multicurrency off, the home currency is always stored.
@@ -1349,7 +1349,7 @@ ReOpen1:
 							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQintDept", DBNull.Value)
 						Else
 
-							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQintDept", CType(Mid(objVendor.cboDepartment.Text, 1, 4), Integer))
+							cmdInsertHistTransDoc.Parameters.AddWithValue("@SQintDept", CType(Split(objVendor.cboDepartment.Text, " ")(0), Integer))
 						End If
 						cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrField1", "")
 						cmdInsertHistTransDoc.Parameters.AddWithValue("@SQstrField2", "")
