@@ -20,16 +20,17 @@ Partial Public Class frmSalesDeliveryAdvice
 #End Region
 
     ''' <summary>
-    ''' Gives a row's issued quantities back to bin availability. The row's entries stay in place,
-    ''' so a second call for the same row adds the quantities again.
+    ''' Gives a row's issued quantities back to bin availability. The row's entries, found by its
+    ''' RowId (column 60), stay in place, so a second call for the same row adds the quantities
+    ''' again.
     ''' </summary>
     Private Sub AdjustPreviousLocationQty(ByVal row As Integer)
         Try
-            Dim strRowDocId As String = flxSales(row, 62)
+            Dim intCurRowId As Integer = CInt(flxSales(row, 60))
             Dim strRowPartNumber As String = flxSales(row, 1)
 
             ' Where(...).ToList() returns an empty list, never Nothing, when the row has no bins.
-            Dim listBinPerRow = listInvBinExtRowId.Where(Function(x) x.strDocId = strRowDocId And x.strPartNumber = strRowPartNumber).ToList()
+            Dim listBinPerRow = listInvBinExtRowId.Where(Function(x) x.intRowId = intCurRowId And x.strPartNumber = strRowPartNumber).ToList()
 
             If listBinPerRow IsNot Nothing Then
                 For Each oBin In listBinPerRow
@@ -47,8 +48,9 @@ Partial Public Class frmSalesDeliveryAdvice
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the per-row bin list from the saved document. Availability is copied from
-    ''' listInvBinExt and not reduced, unlike the pick-ticket path.
+    ''' Rebuilds the per-row bin list from the saved document. A stored bin belongs to the row whose
+    ''' RowId (column 60, which LoadDeliveryAdvice fills from the stored line) is its line number.
+    ''' Availability is copied from listInvBinExt and not reduced, unlike the pick-ticket path.
     ''' </summary>
     Private Sub PrepareBinForAdjust()
         Try
@@ -58,7 +60,7 @@ Partial Public Class frmSalesDeliveryAdvice
             Dim listPartDocBin = dal.ListOrderDocDADTBin(txtDocNumber.Text)
 
             For intRow = 1 To flxSales.Rows.Count - 1
-                Dim listBinPerRow = listPartDocBin.Where(Function(x) x.strDocId = flxSales(intRow, 61)).ToList()
+                Dim listBinPerRow = listPartDocBin.Where(Function(x) x.intLineNo = CInt(flxSales(intRow, 60))).ToList()
 
                 Dim deliveryInvBinExtRowId = New InvBinExt
 
@@ -88,11 +90,13 @@ Partial Public Class frmSalesDeliveryAdvice
     End Sub
 
     ''' <summary>
-    ''' Availability must be restored before the RemoveAll calls below, because they discard the
-    ''' issue quantities it reads.
+    ''' The row's bin entries and BOM lines are found by its RowId (column 60). Availability must be
+    ''' restored before the RemoveAll calls below, because they discard the issue quantities it
+    ''' reads.
     ''' </summary>
     Private Sub AdjustQtyOnRowDelete(ByVal row As Integer)
-        Dim listInvBin As List(Of InvBinExt) = listInvBinExtRowId.Where(Function(x) x.strDocId = flxSales(row, 61)).ToList()
+        Dim intCurRowId As Integer = CInt(flxSales(row, 60))
+        Dim listInvBin As List(Of InvBinExt) = listInvBinExtRowId.Where(Function(x) x.intRowId = intCurRowId).ToList()
 
         If listInvBin IsNot Nothing Then
             For Each oBin In listInvBin
@@ -103,9 +107,9 @@ Partial Public Class frmSalesDeliveryAdvice
             Next
         End If
 
-        listInvBinExtRowId.RemoveAll(Function(x) x.strDocId = flxSales(row, 61))
-        listInvBinExtRowIdBOM.RemoveAll(Function(x) x.strDocId = flxSales(row, 61))
-        lstBOM.RemoveAll(Function(x) x.strDocId = flxSales(row, 61))
+        listInvBinExtRowId.RemoveAll(Function(x) x.intRowId = intCurRowId)
+        listInvBinExtRowIdBOM.RemoveAll(Function(x) x.intMainRowId = intCurRowId)
+        lstBOM.RemoveAll(Function(x) x.intMainLineNo = intCurRowId)
     End Sub
 
 #Region "Bin Manipulation"

@@ -372,13 +372,14 @@ Namespace Forms
         <Fact>
         Public Sub DeliveryAdviceAgainstAnOrderIsRecordedAndReloaded()
             ' The AR panel's Delivery Advice: an order for Blue Bay (in the category the picker lists,
-            ' delivered on advices) picked on its Convert, recorded and reloaded by its number.
+            ' delivered on advices) picked on its Convert, recorded and reloaded by its number; its
+            ' Remove is then cancelled at the reason picker, so the advice stays as recorded.
             Dim strCompany As String = StockedCompany(server)
             Using cn As New SqlConnection(strCompany), cmd As New SqlCommand("UPDATE tblCustomers SET bitInvWorkflowDA = 1, strCustCategory = 'GENERAL' WHERE strCustName = 'Blue Bay Traders'; UPDATE tblPOSOpts SET dteLastUpdatedSynchTime = '2026-01-01'", cn)
                 cn.Open()
                 cmd.ExecuteNonQuery()
             End Using
-            Dim strAdvice As String = Nothing, strReloaded As String = Nothing
+            Dim strAdvice As String = Nothing, strReloaded As String = Nothing, strBins As String = Nothing
             Using main As New frmMain
                 mSystemVariables.MainForm = main
                 DialogPlay.Play(Sub()
@@ -404,6 +405,11 @@ Namespace Forms
                                         frm.Show()
                                         frm.LoadDeliveryAdvice(strAdvice)
                                         strReloaded = frm.txtCustNumber.Text & "|" & frm.txtSONumber.Text & "|" & CStr(frm.flxSales(1, 1)) & "|" & CDec(frm.flxSales(1, 4)).ToString("0")
+                                        ' Remove, stopped at its reason picker, has first taken each line's stored bins
+                                        ' back as that line's own (keyed by its row id).
+                                        frm.btnRemove.PerformClick()
+                                        Dim lstBins = CType(GetType(frmSalesDeliveryAdvice).GetField("listInvBinExtRowId", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), List(Of Global.Palladium.DAL.InvBinExt))
+                                        strBins = String.Join(",", lstBins.Select(Function(b) b.intRowId & " " & b.strBinCode & " " & b.decIssueQty.ToString("0")))
                                     End Using
                                 End Sub,
                                 Function(dlg)
@@ -415,7 +421,13 @@ Namespace Forms
                                         picker.OK_Button.PerformClick()
                                         Return True
                                     End If
-                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?".
+                                    ' Cancel on Remove's reason picker, which writes nothing.
+                                    If TypeOf dlg Is frmSalesOrderReasonCodePicker Then
+                                        dlg.DialogResult = DialogResult.Cancel
+                                        Return True
+                                    End If
+                                    ' Yes to "This is not a Delivery Day for this Customer. Do you want to continue?" and
+                                    ' to Remove's "All remaining items on this document ... will be reversed back into stock".
                                     If dlg.GetType().Name <> "MessageBoxForm" Then Return False
                                     dlg.DialogResult = DialogResult.Yes
                                     Return True
@@ -423,6 +435,8 @@ Namespace Forms
                 mSystemVariables.MainForm = Nothing
             End Using
             Assert.Equal("Blue Bay Traders|SO-000000001|WIDGET|2", strReloaded)
+            ' The line's two widgets, stored against its bin A1, are its own again (row id, bin, quantity).
+            Assert.Equal("1 A1 2", strBins)
             ' The widgets left stock on the advice and nothing is left to deliver on the order.
             Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
