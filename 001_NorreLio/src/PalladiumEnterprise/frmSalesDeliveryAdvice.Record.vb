@@ -144,7 +144,8 @@ Partial Public Class frmSalesDeliveryAdvice
                         cmdBin.Parameters.AddWithValue("@SQBin", oBin.lngBinId)
                         cmdBin.Parameters.AddWithValue("@SQQty", oBin.decIssueQty)
                         cmdBin.ExecuteNonQuery()
-                        oInvEntries.AddBinEntries(oBin.strPartNumber, oBin.strLocName, oBin.decIssueQty, r, oBin.lngBinId)
+                        ' A sales bin entry takes stock out of the bin with a negative quantity.
+                        oInvEntries.AddBinEntries(oBin.strPartNumber, oBin.strLocName, -oBin.decIssueQty, r, oBin.lngBinId)
                     Next
                 End If
             Next

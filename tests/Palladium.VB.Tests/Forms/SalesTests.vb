@@ -439,6 +439,7 @@ Namespace Forms
             Assert.Equal("1 A1 2", strBins)
             ' The widgets left stock on the advice and nothing is left to deliver on the order.
             Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExt WHERE strPartNumber = 'WIDGET'"))
+            Assert.Equal("8.0000", Scalar(strCompany, "SELECT SUM(decOnHand) FROM tblInvExtBin WHERE strPartNumber = 'WIDGET'"))
             Assert.Equal("0.0000", Scalar(strCompany, "SELECT SUM(decQtyRemaining) FROM tblOrderDocDT WHERE strOrdDocID = 'SO-000000001'"))
             Assert.Equal("20.00", Scalar(strCompany, "SELECT CAST(SUM(decAmount) AS decimal(19,2)) FROM tblJournalEnt WHERE intGLNumber = '1250'"))
         End Sub
