@@ -243,6 +243,7 @@ Partial Public Class ucBankManager
         RefreshForm()
         ' Each BeginDataUpdate must be paired with the EndDataUpdate below, so the grids redraw
         ' once after all allocation changes.
+        If IsNothing(gcBankManager.CurrentItem) OrElse DirectCast(gcBankManager.CurrentItem, BMSetup).Posted Then Exit Sub
         gcBankManager.BeginDataUpdate()
         gcAllocations.BeginDataUpdate()
 
@@ -346,9 +347,11 @@ Partial Public Class ucBankManager
                     End If
                 Next
             End If
-            ' A zero remainder leaves nudReceiptUnmatched holding whatever value it had before.
+            ' A zero remainder clears nudReceiptUnmatched.
             If dec <> 0 Then
                 nudReceiptUnmatched.Value = dec
+            Else
+                nudReceiptUnmatched.Value = 0
             End If
         Catch ex As Exception
             ' Errors are shown, not rethrown. Allocations changed before the failure stay changed.
