@@ -127,7 +127,7 @@ Partial Public Class ucBankManager
             Dim success As Boolean = True
 
             ' Only an ArgumentException from the path marks failure here; other read errors fall
-            ' to the outer Catch, which ignores them.
+            ' to the outer Catch, which reports them.
             Try
                 lines = System.IO.File.ReadAllLines(file)
             Catch ex As ArgumentException
@@ -166,7 +166,7 @@ Partial Public Class ucBankManager
 
                         ' Int32.Parse needs exactly the eight yyyyMMdd digits after the tag, e.g.
                         ' 20240115 formats to "2024-01-15"; a value with a time part overflows
-                        ' Int32, and the outer Catch then ends the whole import silently.
+                        ' Int32, and the outer Catch then ends the whole import and reports it.
                         Dim iVal As Integer = Int32.Parse(Line.Substring(10))
                         arrData(1) = String.Format("{0:0000-00-00}", iVal)
                     End If
@@ -190,7 +190,9 @@ Partial Public Class ucBankManager
 
                     End If
                     If Line IsNot Nothing AndAlso Line.Contains("<CHKNUM>") Then
-                        arrData(3).Contains(Line.Substring(8))
+                        If String.IsNullOrEmpty(arrData(3)) Then
+                            arrData(3) = Line.Substring(8)
+                        End If
                     End If
                     ' AndAlso binds tighter than Or, so the Nothing check guards only the NAME
                     ' test; when a block has both NAME and MEMO, whichever line comes later fills
@@ -212,6 +214,8 @@ Partial Public Class ucBankManager
                 Next
             End If
         Catch ex As Exception
+            MsgBox("An error occured when trying to import the file" & vbCrLf & ex.ToString)
+            blnInvalidFile = True
         End Try
     End Sub
 
@@ -307,7 +311,7 @@ Partial Public Class ucBankManager
                             ' The FITID must parse as Int64; otherwise the reference is left
                             ' blank.
                             Dim lVal As Long = Int64.Parse(Line.Trim.Substring(7))
-                            arrData(3) = Line.Substring(7)
+                            arrData(3) = Line.Trim.Substring(7)
                         Catch e As Exception
                             arrData(3) = ""
                         End Try
@@ -333,6 +337,8 @@ Partial Public Class ucBankManager
                 Next
             End If
         Catch ex As Exception
+            MsgBox("An error occured when trying to import the file" & vbCrLf & ex.ToString)
+            blnInvalidFile = True
         End Try
 
     End Sub
