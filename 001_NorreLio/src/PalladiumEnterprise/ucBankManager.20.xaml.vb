@@ -53,8 +53,6 @@ Partial Public Class ucBankManager
             Next
 
         Catch ex As Exception
-            gcBankManager.EndDataUpdate()
-            gcAllocations.EndDataUpdate()
             mSystemVariables.ErrorDialog.Show(ex, frmBankManager, False)
         Finally
             ' Totals are recalculated even after a failure, so they match whatever amounts were
@@ -151,10 +149,10 @@ Partial Public Class ucBankManager
                         Dim temp As Integer = strAcctNo
                     End If
 
-                    ' Errors here are swallowed, and the query still runs with strAcctNo as far as
-                    ' it was set.
+                    ' Errors here leave the row as it is, and no query runs.
                     If mSystemVariables.PL_DepartmentsEnabled Then dept = mSysFunctions.GetDepartmentNumber(strText)
                 Catch ex As Exception
+                    Return ""
                 End Try
 
                 ' Transfer accounts are limited to classes 1, 2, 11 and 12. There is no currency
@@ -206,6 +204,7 @@ Partial Public Class ucBankManager
             End If
             If objReader.IsClosed = False Then objReader.Close()
         End If
+        If objReader.IsClosed = False Then objReader.Close()
     End Function
 
     ''' <summary>
