@@ -342,6 +342,7 @@ Partial Public Class ucBankManager
 
                 Catch ex As Exception
                     ErrorDialog.Show(ex, frmBankManager, False)
+                    blnUpdatingExchangeRate = False
                     Exit Sub
                 Finally
                     Try
