@@ -101,8 +101,8 @@ Partial Public Class ucBankManager
                                 If bmSetup.AccountName.Contains("/") Then
                                     Dim strTemp As String = bmSetup.AccountName.Substring(0, bmSetup.AccountName.IndexOf("/"))
 
-                                    CmdDT.Parameters.AddWithValue("@strCuVeGeInID", strTemp)
                                     intDept = CInt(bmSetup.AccountName.Substring(bmSetup.AccountName.IndexOf("/") + 1))
+                                    CmdDT.Parameters.AddWithValue("@strCuVeGeInID", strTemp)
                                 Else
                                     CmdDT.Parameters.AddWithValue("@strCuVeGeInID", bmSetup.AccountName)
                                     intDept = 0
@@ -144,7 +144,7 @@ Partial Public Class ucBankManager
                         CmdDT.Parameters.AddWithValue("@decCreditsF", bmSetup.Total / bmSetup.CustExchange)
                         CmdDT.Parameters.AddWithValue("@decLineTotExcF", bmSetup.Amount / bmSetup.CustExchange)
                         CmdDT.Parameters.AddWithValue("@decLineTaxAmtF", bmSetup.Tax / bmSetup.CustExchange)
-                        CmdDT.Parameters.AddWithValue("@decLineTotIncF", bmSetup.Amount / bmSetup.CustExchange)
+                        CmdDT.Parameters.AddWithValue("@decLineTotIncF", bmSetup.Total / bmSetup.CustExchange)
                     Else
                         CmdDT.Parameters.AddWithValue("@decCreditsF", CDec(0))
                         CmdDT.Parameters.AddWithValue("@decLineTotExcF", CDec(0))
@@ -173,7 +173,7 @@ Partial Public Class ucBankManager
                             CmdDT.Parameters.AddWithValue("@decDebitsF", bmSetup.Total / bmSetup.CustExchange)
                             CmdDT.Parameters.AddWithValue("@decLineTotExcF", bmSetup.Amount / bmSetup.CustExchange)
                             CmdDT.Parameters.AddWithValue("@decLineTaxAmtF", bmSetup.Tax / bmSetup.CustExchange)
-                            CmdDT.Parameters.AddWithValue("@decLineTotIncF", bmSetup.Amount / bmSetup.CustExchange)
+                            CmdDT.Parameters.AddWithValue("@decLineTotIncF", bmSetup.Total / bmSetup.CustExchange)
                         Else
                             CmdDT.Parameters.AddWithValue("@decDebitsF", CDec(0))
                             CmdDT.Parameters.AddWithValue("@decLineTotExcF", CDec(0))
