@@ -135,7 +135,8 @@ Partial Public Class ucBankManager
                     lblBankExchange.Visibility = Windows.Visibility.Visible
                     lblBankExchange.Label = String.Format("{0} Exchange:", strBankCurrencyCode)
                     nudBankExchange.Visibility = Windows.Visibility.Visible
-                    nudCustExchange.Visibility = Windows.Visibility.Visible
+                    cmdBankExchange.Visibility = Windows.Visibility.Visible
+                    cmdBankExchange.IsEnabled = True
 
                 Else
 
@@ -148,6 +149,7 @@ Partial Public Class ucBankManager
                     cmdBankExchange.IsEnabled = False
 
                     blnUpdatingExchangeRate = True
+                    nudBankExchange.Value = 1
                     blnUpdatingExchangeRate = False
 
                 End If
@@ -285,7 +287,8 @@ Partial Public Class ucBankManager
                 lblBankExchange.Visibility = Windows.Visibility.Visible
                 lblBankExchange.Label = String.Format("{0} Exchange:", strBankCurrencyCode)
                 nudBankExchange.Visibility = Windows.Visibility.Visible
-                nudCustExchange.Visibility = Windows.Visibility.Visible
+                cmdBankExchange.Visibility = Windows.Visibility.Visible
+                cmdBankExchange.IsEnabled = True
 
             Else
 
@@ -297,6 +300,7 @@ Partial Public Class ucBankManager
                 cmdBankExchange.IsEnabled = False
 
                 blnUpdatingExchangeRate = True
+                nudBankExchange.Value = 1
                 blnUpdatingExchangeRate = False
 
             End If
@@ -306,7 +310,12 @@ Partial Public Class ucBankManager
         Catch ex As Exception
             Call ErrorDialog.Show(ex, frmBankManager, False)
             ' roll back the database transactions
-            trn.Rollback()
+            If trn IsNot Nothing Then trn.Rollback()
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
         End Try
 
 
