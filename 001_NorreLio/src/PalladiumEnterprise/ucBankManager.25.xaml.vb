@@ -147,14 +147,18 @@ Partial Public Class ucBankManager
                     Me.lblBankExchange.Visibility = Windows.Visibility.Visible
                     Me.lblBankExchange.Label = String.Format("{0} Exchange:", strBankCurrencyCode)
                     Me.nudBankExchange.Visibility = Windows.Visibility.Visible
-                    Me.nudCustExchange.Visibility = Windows.Visibility.Visible
+                    Me.cmdBankExchange.Visibility = Windows.Visibility.Visible
+                    Me.cmdBankExchange.IsEnabled = True
                 Else
                     Me.lblBankExchange.Label = "Exchange:"
                     Me.lblBankExchange.Visibility = Windows.Visibility.Visible
                     Me.nudBankExchange.Visibility = Windows.Visibility.Visible
                     Me.cmdBankExchange.Visibility = Windows.Visibility.Visible
                     Me.cmdBankExchange.IsEnabled = False
+                    Me.nudBankExchange.MinValue = 1
+                    Me.nudBankExchange.MaxValue = 1
                     Me.blnUpdatingExchangeRate = True
+                    Me.nudBankExchange.Value = 1
                     Me.blnUpdatingExchangeRate = False
                 End If
                 ' This comparison is case-sensitive, unlike the StrComp checks above. This method
@@ -296,7 +300,7 @@ Partial Public Class ucBankManager
             Catch ex As Exception
                 Dim dlg As frmErrorDialog = mSystemVariables.ErrorDialog
                 dlg.Show(ex, frmBankManager, False)
-                trans.Rollback()
+                If trans IsNot Nothing Then trans.Rollback()
             Finally
                 Try
                     ' Nothing for an enum is 0, which is ConnectionState.Closed. The connection is
