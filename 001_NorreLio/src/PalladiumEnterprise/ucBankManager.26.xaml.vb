@@ -98,9 +98,10 @@ Partial Public Class ucBankManager
                         Catch ex2 As Exception
 
                         End Try
-                        ' The error is shown and processing continues, so the line reversals below
-                        ' still run after a rollback here.
+                        ' The error is shown and the line reversals below are skipped after a
+                        ' rollback here.
                         mSystemVariables.ErrorDialog.Show(ex, My.Forms.frmBankManager, False)
+                        Exit Sub
                     Finally
                         Try
                             If Not mSystemVariables.cn.State = Data.ConnectionState.Closed Then
@@ -337,6 +338,13 @@ Partial Public Class ucBankManager
             cmdSettled = New SqlClient.SqlCommand("UPDATE tblCustTrans SET bitSettled = 0 WHERE bitSettled = 1 AND lngCustTrID IN (SELECT lngCustTrID FROM tblCustTransDT WHERE bitReversed = 0 GROUP BY lngCustTrID HAVING SUM(decAmount) <> 0 OR SUM(decAmountF) <> 0)", mSystemVariables.cn, tran)
             cmdSettled.ExecuteNonQuery()
 
+            'Delete detail from bank manager screen.
+            RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, tran)
+
+            ' One commit covers the GL reversal, the deletes, the balance and settled updates and
+            ' the bank-manager line removal.
+            tran.Commit()
+
             'Delete the document associated in tblDocuments
             Dim c1dalInst As New DAL(mSysVariables.PL_CurrentConnectionString)
             Dim clDocument As New Document
@@ -346,13 +354,6 @@ Partial Public Class ucBankManager
                 ' Each match must have a document ID, or .Value throws.
                 c1dalInst.Documents_Delete(item.lngDocumentID.Value)
             Next
-
-            'Delete detail from bank manager screen.
-            RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, tran)
-
-            ' One commit covers the GL reversal, the deletes, the balance and settled updates and
-            ' the bank-manager line removal.
-            tran.Commit()
 
 
         Catch ex As Exception
@@ -447,6 +448,11 @@ Partial Public Class ucBankManager
             cmdTransaction.Parameters.AddWithValue("@SQJEDocID", strGLDocID)
             cmdTransaction.ExecuteNonQuery()
 
+            'Delete details from bank manager screen.
+            RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, tran)
+
+            tran.Commit()
+
             'Delete the document associated in tblDocuments
             Dim c1dalInst As New DAL(mSysVariables.PL_CurrentConnectionString)
             Dim clDocument As New Document
@@ -455,11 +461,6 @@ Partial Public Class ucBankManager
             For Each item In items
                 c1dalInst.Documents_Delete(item.lngDocumentID.Value)
             Next
-
-            'Delete details from bank manager screen.
-            RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, tran)
-
-            tran.Commit()
 
 
         Catch ex As Exception
