@@ -137,20 +137,25 @@ Partial Public Class ucBankManager
             cmdSettlement.ExecuteNonQuery()
 
 
-            'Remove Document
-            Dim objDAL As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
-            Dim doc As New Global.Palladium.DAL.Document
-            doc.strDocumentNumber = txtSourceDoc.Text
-            ' Every document the search returns for the source document number is deleted.
-            Dim lstDocs As List(Of Global.Palladium.DAL.Document) = objDAL.Documents_Search(doc)
-            For Each d As Global.Palladium.DAL.Document In lstDocs
-                objDAL.Documents_Delete(d.lngDocumentID)
-            Next
-
             RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, trans)
 
+            Dim cmdLinesLeft As New SqlCommand("Select Count(*) from tblBankManagerBatchDT where strBMDocID = @SQBMDocID", mSystemVariables.cn, trans)
+            cmdLinesLeft.Parameters.AddWithValue("@SQBMDocID", txtSourceDoc.Text)
+            Dim lngLinesLeft As Long = Convert.ToInt64(cmdLinesLeft.ExecuteScalar)
 
             trans.Commit()
+
+            If lngLinesLeft = 0 Then
+                'Remove Document
+                Dim objDAL As Global.Palladium.DAL.DAL = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
+                Dim doc As New Global.Palladium.DAL.Document
+                doc.strDocumentNumber = txtSourceDoc.Text
+                ' Every document the search returns for the source document number is deleted.
+                Dim lstDocs As List(Of Global.Palladium.DAL.Document) = objDAL.Documents_Search(doc)
+                For Each d As Global.Palladium.DAL.Document In lstDocs
+                    objDAL.Documents_Delete(d.lngDocumentID)
+                Next
+            End If
         Catch ex As Exception
             Try
                 ' Rollback is wrapped in its own Try so a failed rollback does not replace the
@@ -385,9 +390,9 @@ Partial Public Class ucBankManager
                     rw.Item(4) = oTaxLine.DetailLine(i).ItemIsExempt
                     rw.Item(5) = oTaxLine.DetailLine(i).SourceIsExempt
 
-                    ' A nonzero withholding amount already on screen is shown on every detail line
+                    ' A nonzero withholding amount already on screen is shown on a single detail line
                     ' instead of the computed amount.
-                    If nudWithholdTaxAmt.Value <> 0 Then
+                    If nudWithholdTaxAmt.Value <> 0 AndAlso oTaxLine.Count = 1 Then
                         rw.Item(6) = nudWithholdTaxAmt.Value
                     Else
                         rw.Item(6) = oTaxLine.DetailLine(i).ReturnTaxAmount
