@@ -168,8 +168,8 @@ Partial Public Class ucBankManager
         Dim newrow(7) As String '0 account Type, 1 transaction Date, 2 transaction amount , 3 tranid number, 4 transaction description, 5 cheque number, 6 type of transaction (inv)
         For x As Integer = 4 To xlRange.Rows.Count
             Try
-                mySplForm.lblStatus.Text = "Importing Statement Line ... " & counter & " Of " & xlRange.Rows.Count - 4
-                mySplForm.proStatusBar.Maximum = xlRange.Rows.Count - 4
+                mySplForm.lblStatus.Text = "Importing Statement Line ... " & counter & " Of " & xlRange.Rows.Count - 3
+                mySplForm.proStatusBar.Maximum = xlRange.Rows.Count - 3
                 mySplForm.proStatusBar.Value = counter
             Catch ex As Exception
 
@@ -180,7 +180,7 @@ Partial Public Class ucBankManager
             ' Columns 2 and 3 are each checked for a non-zero value. Only column 3 sets the type
             ' and amount.
             For c As Integer = 2 To 3
-                If CDec(xlRange.Cells(x, c).Value.ToString) <> 0 Then
+                If xlRange.Cells(x, c).Value IsNot Nothing AndAlso CDec(xlRange.Cells(x, c).Value.ToString) <> 0 Then
 
 
                     newrow = New String(7) {}
@@ -190,6 +190,20 @@ Partial Public Class ucBankManager
                         newrow(1) = newdate
 
                     Catch ex As Exception
+                        Dim originalString As String
+
+                        originalString = GetDateFormat(Convert.ToString(xlRange.Cells(x, 1).Value))
+                        If originalString = "" Then
+                            System.Windows.MessageBox.Show("Invalid date format. Please change the Date Format to yyyy-MM-dd.", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+
+                            blnInvalidFile = True
+                            Exit Sub
+                        End If
+
+                        Dim dt1 As DateTime = System.DateTime.ParseExact(xlRange.Cells(x, 1).Value, originalString,
+                                                        CultureInfo.InvariantCulture)
+                        Dim newString As String = dt1.ToString("yyyy-MM-dd")
+                        If IsDate(newString) Then newrow(1) = CDate(newString)
                     End Try
 
 
@@ -370,8 +384,8 @@ Partial Public Class ucBankManager
                 For Each transaction In transModel
 
                     Try
-                        mySplForm.lblStatus.Text = "Importing Statement Line ... " & counter & " Of " & transModel.Count - 1
-                        mySplForm.proStatusBar.Maximum = transModel.Count - 1
+                        mySplForm.lblStatus.Text = "Importing Statement Line ... " & counter & " Of " & transModel.Count
+                        mySplForm.proStatusBar.Maximum = transModel.Count
                         mySplForm.proStatusBar.Value = counter
                     Catch ex As Exception
 
