@@ -505,9 +505,9 @@ Partial Public Class ucBankManager
             If cn.State <> ConnectionState.Open Then cn.Open()
             ' When the line's own lngJourID is 0, the query takes the nonzero lngJourID from
             ' another line with the same strJEDocID, or 0 if there is none. If more than one such
-            ' line exists, the subquery returns several values and SQL Server fails the query,
-            ' which is shown as an error. Lines with an empty strJEDocID return no row.
-            Dim sqlGetGLJournals As New SqlCommand("SELECT strJEDocID, CASE WHEN lngJourID = 0 THEN ISNULL((SELECT DTL.lngJourID FROM tblBankManagerBatchDT DTL WHERE DTL.strJEDocID = tblBankManagerBatchDT.strJEDocID AND ISNULL(DTL.lngJourID,0) <> 0),0) ELSE lngJourID END FROM tblBankManagerBatchDT WHERE (strBMDocID = @SQBMDocID) AND (intLineNo = @SQLineNo) AND (ISNULL(strJEDocID,'') <> '')", cn)
+            ' line exists, only one of their values is taken.
+            ' Lines with an empty strJEDocID return no row.
+            Dim sqlGetGLJournals As New SqlCommand("SELECT strJEDocID, CASE WHEN lngJourID = 0 THEN ISNULL((SELECT TOP 1 DTL.lngJourID FROM tblBankManagerBatchDT DTL WHERE DTL.strJEDocID = tblBankManagerBatchDT.strJEDocID AND ISNULL(DTL.lngJourID,0) <> 0),0) ELSE lngJourID END FROM tblBankManagerBatchDT WHERE (strBMDocID = @SQBMDocID) AND (intLineNo = @SQLineNo) AND (ISNULL(strJEDocID,'') <> '')", cn)
             ' The document number comes from the screen, so it must still match the saved batch.
             sqlGetGLJournals.Parameters.AddWithValue("@SQBMDocID", txtSourceDoc.Text)
 
