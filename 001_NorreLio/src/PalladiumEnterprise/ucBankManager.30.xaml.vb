@@ -44,9 +44,8 @@ Partial Public Class ucBankManager
 
         Try
             ' The handler is detached while the Comment cell is rewritten so the write does not
-            ' re-enter it. The Finally block reattaches it on every path, including the early Exit
-            ' Sub exits.
-            RemoveHandler TableView.CellValueChanged, AddressOf TableView_CellValueChanged
+            ' re-enter it. The inner Finally block reattaches it whether the write succeeds or
+            ' fails.
             If String.IsNullOrEmpty(e.Value.Trim) Then Exit Sub
 
             'check for abbreviations
@@ -54,13 +53,16 @@ Partial Public Class ucBankManager
             If abbr Is Nothing Then Exit Sub
             ' The cell is only replaced when the edit actually changed its value.
             If e.OldValue <> e.Value Then
-                gcBankManager.SetFocusedRowCellValue("Comment", abbr.FullForm)
+                RemoveHandler TableView.CellValueChanged, AddressOf TableView_CellValueChanged
+                Try
+                    gcBankManager.SetCellValue(e.RowHandle, "Comment", abbr.FullForm)
+                Finally
+                    AddHandler TableView.CellValueChanged, AddressOf TableView_CellValueChanged
+                End Try
             End If
 
         Catch ex As Exception
 
-        Finally
-            AddHandler TableView.CellValueChanged, AddressOf TableView_CellValueChanged
         End Try
 
 
