@@ -216,6 +216,7 @@ Namespace NorreLio.PalladiumEnterprise
                 End Try
 
             Loop
+            mySR.Close()
         End Sub
 
         Private Sub ImportStandardBankTxt(ByVal strFile As String, ByVal dt As DataTable)
@@ -309,6 +310,7 @@ Namespace NorreLio.PalladiumEnterprise
                     'Second line
                     If strStatementLine.Substring(0, 3) = "052" Then
                         Dim strLineDescription As String = strStatementLine.Substring(3, 48).Trim()
+                        strDescription = strLineDescription
                         strAmmount = strStatementLine.Substring(51, 11).Trim()
                         strCreditDate = strStatementLine.Substring(62, 11).Trim()
                         Dim strDebitDate As String = strStatementLine.Substring(73, 11).Trim()
@@ -353,6 +355,7 @@ Namespace NorreLio.PalladiumEnterprise
                 End Try
 
             Loop
+            mySR.Close()
         End Sub
 
         Public Sub ImportExcel(ByVal file As String, ByVal dt As DataTable)
