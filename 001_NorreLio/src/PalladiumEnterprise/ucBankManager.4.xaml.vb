@@ -27,6 +27,7 @@ Partial Public Class ucBankManager
                 comJEDoc.Parameters.AddWithValue("@SQBMDocID", txtSourceDoc.Text)
                 lngJEDocCount = CLng(comJEDoc.ExecuteScalar)
             Catch
+                Throw
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -162,11 +163,16 @@ Partial Public Class ucBankManager
                 Next
             Catch ex As Exception
                 trnsExists.Rollback()
-                Throw New Exception("Error occured while processing this transaction." + vbNewLine + ex.Message, ex.InnerException)
+                Throw New Exception("Error occured while processing this transaction." + vbNewLine + ex.Message, ex)
             End Try
             trnsExists.Commit()
         Catch ex As Exception
             Throw ex
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
         End Try
     End Sub
     Private Sub SaveClose_Executed(sender As Object, e As ExecutedRoutedEventArgs)
