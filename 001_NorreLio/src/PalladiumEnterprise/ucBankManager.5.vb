@@ -224,7 +224,8 @@ Partial Public Class ucBankManager
 					lblBankExchange.Visibility = Windows.Visibility.Visible
 					lblBankExchange.Label = String.Format("{0} Exchange:", strBankCurrencyCode)
 					nudBankExchange.Visibility = Windows.Visibility.Visible
-					nudCustExchange.Visibility = Windows.Visibility.Visible
+					cmdBankExchange.Visibility = Windows.Visibility.Visible
+					cmdBankExchange.IsEnabled = True
 
 
 				Else
@@ -233,7 +234,10 @@ Partial Public Class ucBankManager
 					nudBankExchange.Visibility = Windows.Visibility.Visible
 					cmdBankExchange.Visibility = Windows.Visibility.Visible
 					cmdBankExchange.IsEnabled = False
+					nudBankExchange.MinValue = 1
+					nudBankExchange.MaxValue = 1
 					blnUpdatingExchangeRate = True
+					nudBankExchange.Value = 1
 					blnUpdatingExchangeRate = False
 
 
@@ -500,9 +504,8 @@ Partial Public Class ucBankManager
 							End If
 
 							cmd.Parameters.AddWithValue("@SQCustID", CustomerName)
-							' The date is sent as text in day, month-name, year form, which SQL
-							' Server parses under the session language.
-							cmd.Parameters.AddWithValue("@SQJournalDate", bmRow.Date.ToString("dd MMMM yyyy"))
+							' The date is sent as a date value, not as text.
+							cmd.Parameters.AddWithValue("@SQJournalDate", bmRow.Date)
 							' An empty search value turns every LIKE into '%%', so the text filter
 							' keeps every row with a non-null value in the tested columns.
 							cmd.Parameters.AddWithValue("@SQDocNumber", "")
@@ -678,6 +681,9 @@ Partial Public Class ucBankManager
 						Trans.Rollback()
 					Catch
 					End Try
+					MessageBox.Show(ex.Message, System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Error)
+				Else
+					Throw
 				End If
 
 			Finally
