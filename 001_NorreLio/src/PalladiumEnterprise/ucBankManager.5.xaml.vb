@@ -337,10 +337,13 @@ Namespace NorreLio.PalladiumEnterprise
                     Throw ex
                 End Try
             Catch ex As Exception
-                ' The exception is rethrown as its own type with the line ID prefixed. This needs
-                ' a constructor taking (String, Exception), or Activator fails instead. The
-                ' zero-amount check above sits outside this Try, so its message is not wrapped
-                ' twice.
+                ' The exception is rethrown as its own type with the line ID prefixed. A type
+                ' without a public constructor taking (String, Exception) is wrapped in a plain
+                ' Exception instead. The zero-amount check above sits outside this Try, so its
+                ' message is not wrapped twice.
+                If ex.GetType().GetConstructor(New System.Type() {GetType(String), GetType(Exception)}) Is Nothing Then
+                    Throw New Exception("Error On Line ID: " & bmRow.ID & vbCrLf & ex.Message, ex)
+                End If
                 Throw CType(Activator.CreateInstance(ex.GetType(), "Error On Line ID: " & bmRow.ID & vbCrLf & ex.Message, ex), Exception)
             End Try
             Return True
