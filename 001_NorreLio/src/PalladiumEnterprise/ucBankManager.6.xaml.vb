@@ -357,8 +357,9 @@ Partial Public Class ucBankManager
                                             Alloc.VarianceHome = amt2
                                             Cash = Cash + duewithreferencerate
                                         Else
-                                            Alloc.ActualPrepayAmountHome = duewithreferencerate
-                                            Alloc.AcutalAPAmountHome = amt2
+                                            TotalDiffForeign = TotalDiffForeign + amt2
+                                            Alloc.AcutalAPAmountHome = duewithreferencerate
+                                            Alloc.VarianceHome = amt2
                                             APs = APs + duewithreferencerate
                                         End If
 
@@ -429,8 +430,9 @@ Partial Public Class ucBankManager
                                             Alloc.VarianceHome = amt2
                                             Cash = Cash + duewithreferencerate
                                         Else
-                                            Alloc.ActualPrepayAmountHome = duewithreferencerate
-                                            Alloc.AcutalAPAmountHome = amt2
+                                            TotalDiffForeign = TotalDiffForeign + amt2
+                                            Alloc.AcutalAPAmountHome = duewithreferencerate
+                                            Alloc.VarianceHome = amt2
                                             APs = APs + duewithreferencerate
                                         End If
 
