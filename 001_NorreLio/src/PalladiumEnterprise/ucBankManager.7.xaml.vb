@@ -327,7 +327,7 @@ Partial Public Class ucBankManager
                                 strDocumentNumberAsPerGrid = alloc.DocumentNumber
                                 ' The invoice prefix is the text before the first "-". For example
                                 ' "INV-1001" gives "INV".
-                                If (strDocumentNumberAsPerGrid.IndexOf("-") >= 0) Then
+                                If (Not String.IsNullOrEmpty(strDocumentNumberAsPerGrid) AndAlso strDocumentNumberAsPerGrid.IndexOf("-") >= 0) Then
                                     iNvoiceNumber = strDocumentNumberAsPerGrid.Substring(0, strDocumentNumberAsPerGrid.IndexOf("-"))
                                 End If
                             End If
@@ -348,7 +348,7 @@ Partial Public Class ucBankManager
                     ' payment. Otherwise the first paying item is used, but only when it is the
                     ' only one.
                     If (lstOrderedAllocs.Count() = 1) Then
-                        If (lstOrderedAllocs.ElementAt(0).DocumentNumber.IndexOf("-") >= 0) Then
+                        If (Not String.IsNullOrEmpty(lstOrderedAllocs.ElementAt(0).DocumentNumber) AndAlso lstOrderedAllocs.ElementAt(0).DocumentNumber.IndexOf("-") >= 0) Then
                             iNvoiceNumber = lstOrderedAllocs.ElementAt(0).DocumentNumber.Substring(0, lstOrderedAllocs.ElementAt(0).DocumentNumber.IndexOf("-"))
                         End If
 
