@@ -159,12 +159,13 @@ Partial Public Class ucBankManager
     ''' It returns that number, or 0 if any step throws.
     ''' </summary>
     Private Function YodleeBankManagerImport(ByVal transactionList As List(Of Global.Palladium.Entities.Yodlee.StatementImportEntity)) As Long
+        Dim frmProgressD As frmProgressDialog = Nothing
         Try
             Dim importFileName As String
             Dim nBMINumber As Long = 0
             strImportedBankStatement = frmBankManagerChooseBank.UcBankManagerChooseBank1.cboBank.Text
 
-            Dim frmProgressD As New frmProgressDialog
+            frmProgressD = New frmProgressDialog
             frmProgressD.Show()
             frmProgressD.lblStatus.Text = "Importing Statement..."
             DoSomething()
@@ -203,26 +204,25 @@ Partial Public Class ucBankManager
             dtImportedStatement.Columns("Zero").DefaultValue = 0
             dtImportedStatement.Columns("User").DefaultValue = mSystemVariables.PL_oCurrentUser.UserName
 
-            If cn.State <> ConnectionState.Open Then cn.Open()
-            ' Reserves the next batch number. It is 1 when the column is empty, otherwise the
-            ' maximum plus one, so a stored 41 gives 42.
-            Dim sqlCmd As New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngBMINumber), 0) + 1 FROM tblLastIDs", cn)
-            Using sqlReader As SqlDataReader = sqlCmd.ExecuteReader
-                sqlReader.Read()
-                nBMINumber = sqlReader.Item(0)
-                sqlReader.Close()
-            End Using
-
-            'In datatable hidden column IDs are not used for updating table tblLastIDs so setting the value here as a default value for each datarow
-            dtImportedStatement.Columns("lngBMINumber").DefaultValue = nBMINumber
-            If cn.State <> ConnectionState.Closed Then cn.Close()
-
             Dim tsLastIDs As SqlTransaction = Nothing
 
             If cn.State <> ConnectionState.Open Then cn.Open()
             tsLastIDs = cn.BeginTransaction
+            Dim sqlCmd As SqlClient.SqlCommand
 
             Try
+                ' Reserves the next batch number. It is 1 when the column is empty, otherwise the
+                ' maximum plus one, so a stored 41 gives 42.
+                sqlCmd = New SqlClient.SqlCommand("SELECT ISNULL(MAX(lngBMINumber), 0) + 1 FROM tblLastIDs WITH (UPDLOCK, HOLDLOCK)", cn, tsLastIDs)
+                Using sqlReader As SqlDataReader = sqlCmd.ExecuteReader
+                    sqlReader.Read()
+                    nBMINumber = sqlReader.Item(0)
+                    sqlReader.Close()
+                End Using
+
+                'In datatable hidden column IDs are not used for updating table tblLastIDs so setting the value here as a default value for each datarow
+                dtImportedStatement.Columns("lngBMINumber").DefaultValue = nBMINumber
+
                 ' There is no WHERE clause, so this sets lngBMINumber on every row of tblLastIDs.
                 sqlCmd = New SqlClient.SqlCommand("UPDATE tblLastIDs SET lngBMINumber = @SQNum", cn, tsLastIDs)
                 sqlCmd.Parameters.AddWithValue("@SQNum", nBMINumber)
@@ -231,6 +231,8 @@ Partial Public Class ucBankManager
             Catch ex As Exception
                 mSystemVariables.ErrorDialog.Show(ex, frmBankManager, False)
                 tsLastIDs.Rollback()
+                frmProgressD.Close()
+                Return 0
             End Try
 
             importStatement(importFileName, dtImportedStatement, transactionList)
@@ -260,6 +262,10 @@ Partial Public Class ucBankManager
             Return nBMINumber
 
         Catch ex As Exception
+            Try
+                If frmProgressD IsNot Nothing Then frmProgressD.Close()
+            Catch
+            End Try
             mSystemVariables.ErrorDialog.Show(ex, frmBankManager, False)
             Return 0
         End Try
