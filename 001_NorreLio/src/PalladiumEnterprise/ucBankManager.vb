@@ -301,7 +301,7 @@ Namespace NorreLio.PalladiumEnterprise
                 Dim RecordBM As Boolean = True
 
                 intIndex = 0
-                intLoopCount = bmsBinding.Count - 1
+                intLoopCount = bmsBinding.Count
                 intIndex = 0
 
                 If RecordBM = True Then
@@ -441,7 +441,7 @@ Namespace NorreLio.PalladiumEnterprise
                                 ' The imported statement row is matched by YodleeReference, or by
                                 ' the source document text when that is empty.
                                 cmdStatImp.Parameters.AddWithValue("@Reference", IIf(feb.YodleeReference Is Nothing Or String.IsNullOrEmpty(feb.YodleeReference), txtSourceDoc.Text, feb.YodleeReference))
-                                cmdStatImp.ExecuteNonQuery()
+                                If feb.Posted Then cmdStatImp.ExecuteNonQuery()
 
                                 ' Only allocations accepted by this line's Legacy_Match are saved,
                                 ' in the same transaction as the line.
@@ -468,9 +468,13 @@ Namespace NorreLio.PalladiumEnterprise
                                 strRecordingErrors += ex.Message & "|"
                                 ' The wrapper is built with the same exception type through its
                                 ' (String, Exception) constructor. A type without that constructor
-                                ' makes CreateInstance throw, which escapes to the outer Catch and
-                                ' ends the run.
-                                Dim ex2 As Exception = Activator.CreateInstance(ex.GetType, "Error On Line ID: " & feb.ID & vbNewLine & ex.Message, ex)
+                                ' is wrapped in a plain Exception instead, and the run continues.
+                                Dim ex2 As Exception
+                                Try
+                                    ex2 = Activator.CreateInstance(ex.GetType, "Error On Line ID: " & feb.ID & vbNewLine & ex.Message, ex)
+                                Catch ex3 As Exception
+                                    ex2 = New Exception("Error On Line ID: " & feb.ID & vbNewLine & ex.Message, ex)
+                                End Try
                                 ErrorDialog.Show(ex2, My.Forms.frmBankManager, False)
                             End If
                             feb.LineError = "Error on Line ID: " & feb.ID & vbNewLine & ex.Message
