@@ -18,9 +18,9 @@ Public Class ucBankManagerChooseBank
                                                             "Stanbic", "Standard Bank Business Online", "Zenith Bank"}
 
     Private Sub btnOK_Click(sender As Object, e As RoutedEventArgs)
-        ' With nothing selected, index 0 is selected instead (the header label after loading), and
-        ' the dialog stays open.
-        If IsNothing(cboBank.SelectedItem) Then
+        ' With nothing or a header selected, index 0 is selected instead (the header label after
+        ' loading), and the dialog stays open.
+        If IsNothing(cboBank.SelectedItem) OrElse TypeOf cboBank.SelectedItem Is ComboBoxItem Then
             cboBank.SelectedIndex = 0
             Exit Sub
         End If
@@ -49,7 +49,7 @@ Public Class ucBankManagerChooseBank
     ''' </summary>
     Private Sub cboBank_KeyDown(sender As Object, e As Input.KeyEventArgs) Handles cboBank.KeyDown
         If e.Key = Input.Key.Enter Then
-            If IsNothing(cboBank.SelectedItem) Then
+            If IsNothing(cboBank.SelectedItem) OrElse TypeOf cboBank.SelectedItem Is ComboBoxItem Then
                 cboBank.SelectedIndex = 0
                 Exit Sub
             End If
@@ -126,7 +126,7 @@ Public Class ucBankManagerChooseBank
 
 
         Catch ex As Exception
-
+            System.Windows.MessageBox.Show("Custom layouts could not be loaded: " & ex.Message)
         Finally
             ' Any error leaves the items added so far in the list.
             Try
