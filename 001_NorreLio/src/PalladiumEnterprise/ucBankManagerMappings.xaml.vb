@@ -105,12 +105,12 @@ Public Class ucBankManagerMappings
     End Sub
 
     Private Sub DeleteMappings_Executed(sender As Object, e As System.Windows.Input.ExecutedRoutedEventArgs)
+        If gcMappings.GetFocusedRowCellValue("strMappingName") Is Nothing Then Exit Sub
         gcMappings.BeginDataUpdate()
         Dim item As BMMappings = gcMappings.CurrentItem
         Dim bindinglist As BindingList(Of BMMappings) = gcMappings.ItemsSource
 
-        ' This needs a focused row. Without one, ToString fails here, outside the Try, and
-        ' BeginDataUpdate has already run.
+        ' This needs a focused row. Without one, the command returns before BeginDataUpdate.
         Dim strName As String = gcMappings.GetFocusedRowCellValue("strMappingName").ToString
 
         Try
@@ -126,10 +126,10 @@ Public Class ucBankManagerMappings
             sqlComm.Parameters.AddWithValue("@strMappingName", strName)
             sqlComm.ExecuteNonQuery()
             ' The item is removed from the list only after the DELETE succeeds. Any error is
-            ' swallowed and leaves the row on screen.
+            ' shown to the user and leaves the row on screen.
             bindinglist.Remove(item)
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, frmBankManager, False)
         Finally
             ' EndDataUpdate is in the Finally so it always pairs with BeginDataUpdate, even when
             ' the delete fails.
@@ -150,6 +150,7 @@ Public Class ucBankManagerMappings
     End Sub
 
     Public Sub EditMappings()
+        If gcMappings.GetFocusedRowCellValue("strMappingName") Is Nothing Then Exit Sub
         ' ------------------------------- Get the selected Name --------------------------------------
         Dim strName As String = gcMappings.GetFocusedRowCellValue("strMappingName").ToString
         Dim strComment As String = gcMappings.GetFocusedRowCellValue("strComment").ToString
