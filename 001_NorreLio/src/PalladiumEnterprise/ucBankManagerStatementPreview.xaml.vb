@@ -161,6 +161,7 @@ Namespace NorreLio.PalladiumEnterprise
         Private Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
             Dim bmRow As BMSetup = gcPreview.CurrentItem
             Dim BD As BindingList(Of BMSetup) = gcPreview.ItemsSource
+            Dim lstDeleted As New List(Of BMSetup)
 
 
             Dim strDeleteCommand As String
@@ -183,10 +184,13 @@ Namespace NorreLio.PalladiumEnterprise
                     sqlComDelete.Parameters.AddWithValue("@SQlngImportedID", lngImportID)
                     sqlComDelete.Parameters.AddWithValue("@SQlngId", row.ID)
                     sqlComDelete.ExecuteNonQuery()
-                    BD.Remove(row)
+                    lstDeleted.Add(row)
 
                 Next
                 sqlTrans.Commit()
+                For Each delRow As BMSetup In lstDeleted
+                    BD.Remove(delRow)
+                Next
 
             Catch ex As Exception
                 sqlTrans.Rollback()
@@ -201,16 +205,16 @@ Namespace NorreLio.PalladiumEnterprise
             ' Remove does nothing when the focused row was already among the selected rows taken
             ' out above.
             Try
-                BD.Remove(bmRow)
+                If lstDeleted.Contains(bmRow) Then BD.Remove(bmRow)
             Catch ex As Exception
             End Try
         End Sub
 
         Private Sub mnuEditMappings_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
             Try
-                ' ToString on a Nothing cell throws. The inner Try covers only MappingName, so a
-                ' Nothing comment, type, account or tax code ends the handler through the outer
-                ' Catch without opening the form.
+                ' ToString on a Nothing cell throws. The inner Try covers only MappingName, and
+                ' Convert.ToString turns a Nothing comment, type, account or tax code into an
+                ' empty string.
                 Dim strMapText As String = gcPreview.GetFocusedRowCellValue("StatementDescription").ToString
                 Try
                     ' A mapping name already on the line is preferred over the statement
@@ -218,11 +222,11 @@ Namespace NorreLio.PalladiumEnterprise
                     strMapText = IIf(gcPreview.GetFocusedRowCellValue("MappingName").ToString.Length = 0, strMapText, gcPreview.GetFocusedRowCellValue("MappingName").ToString)
                 Catch
                 End Try
-                Dim strComment As String = gcPreview.GetFocusedRowCellValue("Comment").ToString
-                Dim strAccType As String = gcPreview.GetFocusedRowCellValue("AccountType").ToString
-                Dim strDocType As String = gcPreview.GetFocusedRowCellValue("DocumentType").ToString
-                Dim strAccName As String = gcPreview.GetFocusedRowCellValue("AccountName").ToString
-                Dim strTaxCode As String = gcPreview.GetFocusedRowCellValue("TaxCode").ToString
+                Dim strComment As String = Convert.ToString(gcPreview.GetFocusedRowCellValue("Comment"))
+                Dim strAccType As String = Convert.ToString(gcPreview.GetFocusedRowCellValue("AccountType"))
+                Dim strDocType As String = Convert.ToString(gcPreview.GetFocusedRowCellValue("DocumentType"))
+                Dim strAccName As String = Convert.ToString(gcPreview.GetFocusedRowCellValue("AccountName"))
+                Dim strTaxCode As String = Convert.ToString(gcPreview.GetFocusedRowCellValue("TaxCode"))
                 Dim pPriority As Integer = 1
 
 
@@ -255,6 +259,7 @@ Namespace NorreLio.PalladiumEnterprise
                 End If
 
             Catch ex As Exception
+                mSystemVariables.ErrorDialog.Show(ex, frmBankManagerStatementPreview, False)
             End Try
 
         End Sub
@@ -274,6 +279,7 @@ Namespace NorreLio.PalladiumEnterprise
                 If cn.State <> ConnectionState.Open Then cn.Open()
 
                 Try
+                    sqlTrans = cn.BeginTransaction
                     Dim intID As Integer = 0
                     Dim dteCurrentDate As DateTime = Date.Now
                     Dim dteDate As Date = dteCurrentDate.Date
@@ -317,7 +323,6 @@ Namespace NorreLio.PalladiumEnterprise
                     End If
 
                     Dim NewBM As BindingList(Of BMSetup) = frmBankManagerSplit.UcBankManagerSplit1.gcSplitting.ItemsSource
-                    sqlTrans = cn.BeginTransaction
 
                     For Each item In NewBM
                         ' Split lines with no account or a zero amount are skipped and use up no
@@ -392,7 +397,7 @@ Namespace NorreLio.PalladiumEnterprise
                     sqlTrans.Commit()
 
                 Catch ex As Exception
-                    sqlTrans.Rollback()
+                    If sqlTrans IsNot Nothing Then sqlTrans.Rollback()
                     mSystemVariables.ErrorDialog.Show(ex, frmBankManagerStatementPreview, False)
                 End Try
                 ' The grid is reloaded from the table whether the split committed or not.
@@ -790,8 +795,7 @@ A:
                                 blnSelected = True
                                 Dim TaxLineC As New clTaxLine(cTaxCL, TaxEx)
                                 TaxLineC.InputTaxCode = cTaxCL.Code(i).Code
-                                If TaxLineC.LineNotValid = True Then
-                                ElseIf TaxLineC.ReturnTaxIncluded = True Or TaxLineC.ReturnTotalRate = 0 Then
+                                If TaxLineC.LineNotValid = False AndAlso (TaxLineC.ReturnTaxIncluded = True Or TaxLineC.ReturnTotalRate = 0) Then
                                 Else
 
                                     gcPreview.SetFocusedRowCellValue("TaxCode", "")
@@ -824,8 +828,7 @@ A:
                                 blnSelected = True
                                 Dim TaxLineC As New clTaxLine(cTaxCM, TaxEx)
                                 TaxLineC.InputTaxCode = cTaxCM.Code(i).Code
-                                If TaxLineC.LineNotValid = True Then
-                                ElseIf TaxLineC.ReturnTaxIncluded = True Or TaxLineC.ReturnTotalRate = 0 Then
+                                If TaxLineC.LineNotValid = False AndAlso (TaxLineC.ReturnTaxIncluded = True Or TaxLineC.ReturnTotalRate = 0) Then
                                 Else
                                     gcPreview.SetFocusedRowCellValue("TaxCode", "")
                                     blnSelected = False
