@@ -9,12 +9,14 @@ Partial Public Class ucBankManagerStatementPreviews
     Friend lngImportedID As String
     Dim parentForm As Forms.Form = Nothing
     Public IsNewImportClick As Boolean = False
+    Private blnLoadedByUser As Boolean = False
     Private Sub ucBankManagers_Loaded(sender As Object, e As RoutedEventArgs)
 
     End Sub
 
 
     Public Sub LoadImports(dateStart As Date, dateEnd As Date, Optional ByVal blnByUser As Boolean = False)
+        blnLoadedByUser = blnByUser
 
         Try
             ' Finds the WinForms form hosting this control through its ElementHost. Any failure is
@@ -107,8 +109,8 @@ Partial Public Class ucBankManagerStatementPreviews
     End Sub
 
     Private Sub btnRefresh_Click(sender As Object, e As RoutedEventArgs)
-        ' The per-user flag is not passed, so a refresh lists imports from all users.
-        LoadImports(dteStart.DateTime.Date, dteEnd.DateTime.Date)
+        ' The per-user flag from the last load is passed again, so a refresh keeps the same filter.
+        LoadImports(dteStart.DateTime.Date, dteEnd.DateTime.Date, blnLoadedByUser)
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As RoutedEventArgs)
