@@ -118,7 +118,7 @@ Partial Public Class ucCostTypes
             dataLayer.CostTypes_Delete(item.strCode)
             mSystemVariables.MainForm.RefreshAllForms()
         Catch ex As Exception
-
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             ' The list refreshes whether or not the delete succeeded.
             RefreshForm()
