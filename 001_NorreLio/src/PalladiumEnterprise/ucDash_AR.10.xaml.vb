@@ -103,9 +103,9 @@ Partial Public Class ucDash_AR
             dtProcessTemp.Columns.Add(dcCustomerName)
             Dim dcCustomerCategory As New DataColumn("CustCate", GetType(String))
             dtProcessTemp.Columns.Add(dcCustomerCategory)
-            ' AmountTotal is a String column, so the running sum is held as text and read back
-            ' with CDec when filtering.
-            Dim dcTotal As New DataColumn("AmountTotal", GetType(String))
+            ' AmountTotal is a Decimal column, so the running sum is held as a decimal and read
+            ' back with CDec when filtering.
+            Dim dcTotal As New DataColumn("AmountTotal", GetType(Decimal))
             dtProcessTemp.Columns.Add(dcTotal)
 
             Dim dtProcessMonths As DataTable = dtProcessTemp.Clone
