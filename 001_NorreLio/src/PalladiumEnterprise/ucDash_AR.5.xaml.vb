@@ -174,8 +174,8 @@ Namespace NorreLio.PalladiumEnterprise
         End Sub
 
         Public Sub LoadLayout()
-            ' Any exception while loading is caught and dropped, and the dashboard keeps whatever
-            ' was added before the failure.
+            ' Any exception while loading is caught, whatever was added before the failure is
+            ' cleared, and the default dashboard is drawn.
             Try
                 Dim g As New clGlobalSet(clGlobalSet.PalladiumApplication.Enterprise)
                 Dim ms As MemoryStream = g.LoadDashboardLayout("AccountsReceivable")
@@ -224,7 +224,9 @@ Namespace NorreLio.PalladiumEnterprise
 
                 xReader.Close()
             Catch ex As Exception
-
+                flcDashboard.Children.Clear()
+                lstWidgetsTagsCollection.Clear()
+                DrawNewDashboard()
             End Try
         End Sub
 
