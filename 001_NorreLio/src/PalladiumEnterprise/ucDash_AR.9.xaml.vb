@@ -286,9 +286,9 @@ Partial Public Class ucDash_AR
 
             Dim dblPeriodBalance As Decimal = 0
 
-            ' Year and Month are each compared against the From date. The result is used only to
+            ' Rows at or after the From date's year and month are selected. The result is used only to
             ' detect that nothing is in range.
-            Dim rows() As DataRow = CType(dtDueBalance, DataTable).Select("Year >= '" & dpDueBalancesFrom.DateTime.Year & "' AND Month >= '" & dpDueBalancesFrom.DateTime.Month & "'",
+            Dim rows() As DataRow = CType(dtDueBalance, DataTable).Select("Year > '" & dpDueBalancesFrom.DateTime.Year & "' OR (Year = '" & dpDueBalancesFrom.DateTime.Year & "' AND Month >= '" & dpDueBalancesFrom.DateTime.Month & "')",
                                                                                      "",
                                                                                  DataViewRowState.CurrentRows)
             ' When no row falls in range for any category, each series still gets a zero "Current
@@ -306,14 +306,14 @@ Partial Public Class ucDash_AR
                 End If
                 ' Single quotes in the category are doubled so a name like O'Brien stays a valid
                 ' string literal in the Select expression.
-                Dim rowsbyCategory() As DataRow = CType(dtDueBalance, DataTable).Select("Year >= '" & dpDueBalancesFrom.DateTime.Year & "' AND Month >= '" & dpDueBalancesFrom.DateTime.Month & "' AND Category = '" & lstDueBalanceCategory(i).Replace("'", "''") & "'",
+                Dim rowsbyCategory() As DataRow = CType(dtDueBalance, DataTable).Select("(Year > '" & dpDueBalancesFrom.DateTime.Year & "' OR (Year = '" & dpDueBalancesFrom.DateTime.Year & "' AND Month >= '" & dpDueBalancesFrom.DateTime.Month & "')) AND Category = '" & lstDueBalanceCategory(i).Replace("'", "''") & "'",
                                                                                      "",
                                                                                  DataViewRowState.CurrentRows)
                 Dim strPeriod As String = String.Empty
 
                 ' Columns are read by position here: 0 category, 1 balance, 2 month, 3 year.
                 ' Reordering the columns of dtDueBalance changes what is summed and compared.
-                If CInt(dtDueBalance.Rows(j)(3)) >= dpDueBalancesFrom.DateTime.Year And CInt(dtDueBalance.Rows(j)(2)) >= dpDueBalancesFrom.DateTime.Month Then
+                If CInt(dtDueBalance.Rows(j)(3)) > dpDueBalancesFrom.DateTime.Year Or (CInt(dtDueBalance.Rows(j)(3)) = dpDueBalancesFrom.DateTime.Year And CInt(dtDueBalance.Rows(j)(2)) >= dpDueBalancesFrom.DateTime.Month) Then
                     strPeriod = "Current Month"
                     dblPeriodBalance = dblPeriodBalance + CDec(dtDueBalance.Rows(j)(1))
                     intCnt = intCnt + 1
@@ -331,13 +331,14 @@ Partial Public Class ucDash_AR
 
                     ' A null balance on an older period is shown as zero rather than carrying over
                     ' the previous value.
+                    Dim dblOlderBalance As Decimal = 0
                     If Not DBNull.Value.Equals(dtDueBalance.Rows(j)(1)) Then
-                        dblPeriodBalance = dtDueBalance.Rows(j)(1)
+                        dblOlderBalance = dtDueBalance.Rows(j)(1)
                     Else
-                        dblPeriodBalance = 0
+                        dblOlderBalance = 0
                     End If
 
-                    chartSeries.Points.Add(New SeriesPoint(strPeriod, dblPeriodBalance))
+                    chartSeries.Points.Add(New SeriesPoint(strPeriod, dblOlderBalance))
                 End If
 
             Next
