@@ -354,7 +354,7 @@ Namespace NorreLio.PalladiumEnterprise
         ''' </summary>
         Private Sub bgDueBalance_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
             Dim result As ArrayList = New ArrayList
-            If e.Result IsNot Nothing Then
+            If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
                 result = e.Result
                 dtDueBalance = TryCast(result(0), DataTable)
                 lstDueBalanceCategory = TryCast(result(1), List(Of String))
@@ -380,7 +380,7 @@ Namespace NorreLio.PalladiumEnterprise
         ''' </summary>
         Private Sub bgSales_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
             Dim result As New DataTable
-            If e.Result IsNot Nothing Then
+            If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
                 result = e.Result
             Else
                 result = Nothing
@@ -402,7 +402,7 @@ Namespace NorreLio.PalladiumEnterprise
 
         Private Sub bgOpenOrders_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
             Dim result As New DataTable
-            If e.Result IsNot Nothing Then
+            If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
                 result = e.Result
             Else
                 result = Nothing
@@ -423,7 +423,7 @@ Namespace NorreLio.PalladiumEnterprise
 
         Private Sub bgOpenQuotes_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
             Dim result As New DataTable
-            If e.Result IsNot Nothing Then
+            If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
                 result = e.Result
             Else
                 result = Nothing
