@@ -49,11 +49,9 @@ Partial Public Class ucDash_AccountsPayable
 
 
         'Set First Row as Selected Value in Vendor Lookup Edit on change of Vendor Category
-        If StrComp(Convert.ToString(cboVendorCategory.SelectedValue), "<< All >>", CompareMethod.Text) = 0 Then
-            ' Index 0 is the "<< All >>" row inserted by GetVendorsData. The vendor selection is
-            ' reset only when the category is "<< All >>".
-            cboVendors.SelectedIndex = 0
-        End If
+        ' Index 0 is the "<< All >>" row inserted by GetVendorsData. The vendor selection is
+        ' reset for every category.
+        cboVendors.SelectedIndex = 0
     End Sub
 
 
@@ -316,6 +314,9 @@ Partial Public Class ucDash_AccountsPayable
             End If
             reader.Close()
         Catch ex As Exception
+            flcDashboard.Children.Clear()
+            lstWidgetsTagsCollection.Clear()
+            DrawNewDashboard()
 
         End Try
     End Sub
