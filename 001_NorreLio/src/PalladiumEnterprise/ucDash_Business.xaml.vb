@@ -52,7 +52,9 @@ Namespace NorreLio.PalladiumEnterprise
             flowLayoutWidth = flcDashboard.ActualWidth
             flowLayoutHeight = flcDashboard.ActualHeight
             'Load All Dashboard Controls on the Form
-            RefreshForm()
+            If IsNothing(gbActiveProjects) Then
+                RefreshForm()
+            End If
         End Sub
 
         Public Sub RefreshForm()
@@ -435,8 +437,8 @@ Namespace NorreLio.PalladiumEnterprise
 
         Public Sub LoadLayout()
 
-            ' Every exception is swallowed. One raised before DrawNewDashboard or ReadFromXML
-            ' leaves the dashboard without widgets.
+            ' Any exception is reported, and the default dashboard is drawn if the widget was not
+            ' placed.
             Try
                 Dim Settings As New clGlobalSet(8)
                 Dim pStream As MemoryStream = Settings.LoadDashboardLayout("Business")
@@ -484,7 +486,10 @@ Namespace NorreLio.PalladiumEnterprise
 
                 layoutReader.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                If Not Me.flcDashboard.Children.Contains(gbActiveProjects) Then
+                    DrawNewDashboard()
+                End If
             End Try
 
         End Sub
