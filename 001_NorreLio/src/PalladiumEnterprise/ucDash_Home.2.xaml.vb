@@ -22,7 +22,7 @@ Partial Public Class ucDash_Home
     ''' </summary>
     Private Sub bgUserPerformance_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
         Dim dt As DataTable = New DataTable
-        If e.Result IsNot Nothing Then
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
             dt = CType(e.Result, DataTable)
         Else
             dt = Nothing
@@ -55,6 +55,9 @@ Partial Public Class ucDash_Home
     ''' never sees a partly loaded series.
     ''' </summary>
     Private Sub bgSalesHistory_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            Exit Sub
+        End If
         LoadSalesHistoryUIAfterLoadData()
     End Sub
 
