@@ -155,7 +155,7 @@ Partial Public Class ucDash_Home
 
     Private Sub btnSalesHistorySaveSettings_Click(sender As Object, e As RoutedEventArgs)
         SaveSalesHistorySettings()
-        gridSalesHistoryFilter.Visibility = Visibility.Collapsed
+        spSalesHistoryChild.Visibility = Visibility.Collapsed
         tgbEditSettings.Content = "Settings"
         tgbEditSettings.IsChecked = False
     End Sub
