@@ -69,7 +69,7 @@ Partial Public Class ucDash_Home
 
 #Region "LAYOUT METHODS"
     Public Sub LoadLayout()
-        ' Any exception is swallowed, so a failure can leave the dashboard partly built.
+        ' Any exception is shown to the user. A failure can still leave the dashboard partly built.
         Try
             Dim gSet As clGlobalSet = New clGlobalSet(clGlobalSet.PalladiumApplication.DashBoard)
 
@@ -122,7 +122,7 @@ Partial Public Class ucDash_Home
 
 
         Catch ex As Exception
-
+            System.Windows.MessageBox.Show("The dashboard layout could not be loaded." & Environment.NewLine & ex.Message, "Dashboard", MessageBoxButton.OK, MessageBoxImage.Warning)
         End Try
     End Sub
 
