@@ -83,6 +83,8 @@ Partial Public Class ucDash_Home
         ' The settings area starts hidden; only the chart shows by default.
         spReceivablesChild.Visibility = Windows.Visibility.Collapsed
 
+        ' The settings controls are built only once; a refresh reuses them.
+        If IsNothing(spReceivablesChild.Parent) Then
         Dim gridReceivableSettings1 As New Grid()
 
         Dim g1Row0 As New RowDefinition()
@@ -181,6 +183,7 @@ Partial Public Class ucDash_Home
         spReceivablesChild.Children.Add(btnReceivablesSaveSettings)
 
         spReceivables.Children.Add(spReceivablesChild)
+        End If
     End Sub 'LoadReceivablesUIBeforeLoadData
 
     Private Sub LoadReceivablesUIAfterLoadData()
@@ -233,6 +236,8 @@ Partial Public Class ucDash_Home
         ' The filter grid starts hidden, so only the chart shows by default.
         gridTopVendorsFilter.Visibility = Windows.Visibility.Collapsed
 
+        ' The filter controls are built only once; a refresh reuses them.
+        If IsNothing(gridTopVendorsFilter.Parent) Then
         Dim g1Row0 As New RowDefinition()
         g1Row0.Height = New GridLength(35)
         gridTopVendorsFilter.RowDefinitions.Add(g1Row0)
@@ -325,6 +330,7 @@ Partial Public Class ucDash_Home
         gridTopVendorsFilter.Children.Add(btnSaveSettings)
 
         spTopVendors.Children.Add(gridTopVendorsFilter)
+        End If
     End Sub 'LoadTopVendorsUIBeforeLoadData
 
     Private Sub LoadTopVendorsUIAfterLoadData()
@@ -377,6 +383,8 @@ Partial Public Class ucDash_Home
         ' The filter grid starts hidden, so only the chart shows by default.
         gridTopCustomersFilter.Visibility = Windows.Visibility.Collapsed
 
+        ' The filter controls are built only once; a refresh reuses them.
+        If IsNothing(gridTopCustomersFilter.Parent) Then
         Dim g1Row0 As New RowDefinition()
         g1Row0.Height = New GridLength(35)
         gridTopCustomersFilter.RowDefinitions.Add(g1Row0)
@@ -465,6 +473,7 @@ Partial Public Class ucDash_Home
         gridTopCustomersFilter.Children.Add(btnSaveSettings)
 
         spTopCustomers.Children.Add(gridTopCustomersFilter)
+        End If
     End Sub 'LoadTopCustomersUIBeforeLoadData
 
     Private Sub LoadTopCustomersUIAfterLoadData()
