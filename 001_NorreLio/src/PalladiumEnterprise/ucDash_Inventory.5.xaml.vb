@@ -203,8 +203,8 @@ Partial Public Class ucDash_Inventory
         gridViewColumn3.Width = 130
         gridViewColumn3.Header = "Value"
 
-        ' The list is bound to a local table created in this method, not to dtTopSalesItemByValue.
-        lst.ItemsSource = dt.DefaultView
+        ' The list is bound to dtTopSalesItemByValue, so it must be set before the list is built.
+        lst.ItemsSource = dtTopSalesItemByValue.DefaultView
 
         Return lst
 
@@ -351,8 +351,8 @@ Partial Public Class ucDash_Inventory
         gridViewColumn3.Width = 130
         gridViewColumn3.Header = "Quantity"
 
-        ' The list is bound to a local table created in this method, not to dtTopSalesItemByQty.
-        lst.ItemsSource = dt.DefaultView
+        ' The list is bound to dtTopSalesItemByQty, so it must be set before the list is built.
+        lst.ItemsSource = dtTopSalesItemByQty.DefaultView
 
         Return lst
 
