@@ -227,7 +227,7 @@ Namespace NorreLio.PalladiumEnterprise
 		Private Sub bgTopSalesItemByQty_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
 			Dim dt As New DataTable()
 
-			If Not e.Result Is Nothing Then
+			If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
 				dt = CType(e.Result, DataTable)
 			Else
 				dt = Nothing
@@ -251,7 +251,7 @@ Namespace NorreLio.PalladiumEnterprise
 		Private Sub bgTopSalesItemByMargin_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
 			Dim dt As New DataTable()
 
-			If Not e.Result Is Nothing Then
+			If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
 				dt = CType(e.Result, DataTable)
 			Else
 				dt = Nothing
@@ -273,7 +273,7 @@ Namespace NorreLio.PalladiumEnterprise
 		Private Sub bgTopSalesItemByValue_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
 			Dim dt As New DataTable()
 
-			If Not e.Result Is Nothing Then
+			If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
 				dt = CType(e.Result, DataTable)
 			Else
 				dt = Nothing
@@ -295,7 +295,7 @@ Namespace NorreLio.PalladiumEnterprise
 		Private Sub bgItemQty_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
 			Dim dt As New DataTable()
 
-			If Not e.Result Is Nothing Then
+			If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
 				dt = CType(e.Result, DataTable)
 			Else
 				dt = Nothing
@@ -320,7 +320,7 @@ Namespace NorreLio.PalladiumEnterprise
 		Private Sub bgSalesReport_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
 			Dim dt As New DataTable()
 
-			If Not e.Result Is Nothing Then
+			If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
 				dt = CType(e.Result, DataTable)
 			Else
 				dt = Nothing
