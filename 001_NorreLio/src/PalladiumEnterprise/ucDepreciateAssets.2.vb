@@ -94,7 +94,7 @@ Partial Public Class ucDepreciateAssets
                             Dim endOfFinancialYear As Date = New Date(Date.Now.Year, 12, 31)
                             For i As Integer = 1 To CInt(totalAccumulatedDateDifference)
                                 Dim annualDepreciationAmount As Decimal = 0
-                                Dim yearNo As Object = Math.Ceiling(i / 12)
+                                Dim yearNo As Object = Math.Ceiling(i / endOfFinancialYear.DayOfYear)
                                 For Each year As DAL.DepreciationMethodYear In years
                                     If year.intYearNumber = yearNo Then
                                         annualDepreciationAmount = year.decPercentage
@@ -278,7 +278,7 @@ Partial Public Class ucDepreciateAssets
                             Dim endOfFinancialYear As Date = New Date(Date.Now.Year, 12, 31)
                             For i As Integer = 1 To CInt(totalAccumulatedDateDifference)
                                 Dim annualDepreciationAmount As Decimal = 0
-                                Dim yearNo As Object = Math.Ceiling(i / 12)
+                                Dim yearNo As Object = Math.Ceiling(i / endOfFinancialYear.DayOfYear)
                                 For Each year As DAL.DepreciationMethodYear In years
                                     If year.intYearNumber = yearNo Then
                                         annualDepreciationAmount = year.decPercentage
