@@ -81,7 +81,7 @@ Partial Public Class ucDepreciateAssets
                         Dim dteLastDay = New Date(Date.Now.Year, 12, 31)
                         For i As Integer = 1 To lngDays
                             Dim decYearDepreciationAmount As Decimal = 0
-                            Dim lngYear As Object = Math.Ceiling(i / 12)
+                            Dim lngYear As Object = Math.Ceiling(i / dteLastDay.DayOfYear)
                             For Each objItem In methodYears
                                 If objItem.intYearNumber = lngYear Then
                                     decYearDepreciationAmount = objItem.decPercentage
@@ -253,7 +253,7 @@ Partial Public Class ucDepreciateAssets
                         Dim dteLastDay = New Date(Date.Now.Year, 12, 31)
                         For i As Integer = 1 To lngDays
                             Dim decYearDepreciationAmount As Decimal = 0
-                            Dim lngYear As Object = Math.Ceiling(i / 12)
+                            Dim lngYear As Object = Math.Ceiling(i / dteLastDay.DayOfYear)
                             For Each objItem In methodYears
                                 If objItem.intYearNumber = lngYear Then
                                     decYearDepreciationAmount = objItem.decPercentage
