@@ -48,8 +48,10 @@ Partial Public Class ucDepreciateAssets
         ' Runs (intYearsAfterStartDate - intAddYear + 1) times; when that is zero or less, only
         ' the final-year charge below applies.
         For i As Integer = 0 To intYearsAfterStartDate - intAddYear
-            dteCurrent = dteCurrent.AddYears(i)
-            dteNext = dteNext.AddYears(i)
+            If i > 0 Then
+                dteCurrent = dteNext.AddDays(1)
+                dteNext = New Date(dteNext.Year + 1, dteNext.Month, Date.DaysInMonth(dteNext.Year + 1, dteNext.Month))
+            End If
 
             If depreMethod = PL_DepreciationCalculationMethod.ReducingBalance Then
                 If methodNo.HasValue Then
