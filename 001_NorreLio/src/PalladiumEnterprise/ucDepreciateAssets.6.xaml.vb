@@ -171,7 +171,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                                 'Calculcate total depreciation amount so far
                                 For intMonth As Integer = 1 To intMonths
-                                    decDepreciationValue = decDepreciationValue + (decIniPercentageAmount + (initialDepreciationValue / intNumberOfMonths))
+                                    decDepreciationValue = decDepreciationValue + If(intMonth = 1, decIniPercentageAmount, 0D) + (initialDepreciationValue / intNumberOfMonths)
                                 Next
 
                             ElseIf companyOptions.intDepreciationCalculationMethod = 2 Then
@@ -259,6 +259,9 @@ Namespace NorreLio.PalladiumEnterprise
                                 ' So depreciation per day = 0.794520/365 = 0.0022  *  59 = 0.129727
                                 ' 0.0022 because a year has 365 days and  depreciation has been accessed until 01/03/YYYY which is 59 days in a year
                                 decDepreciationValue = (objAsset.decDepreciableValue / intDays) * monthsPart
+                                If decDepreciationValue > objAsset.decDepreciableValue Then
+                                    decDepreciationValue = objAsset.decDepreciableValue
+                                End If
 
                             End If
                         End If
@@ -427,7 +430,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                                 'Calculcate total depreciation amount so far
                                 For intMonth As Integer = 1 To intMonths
-                                    decDepreciationValue = decDepreciationValue + (decIniPercentageAmount + (initialDepreciationValue / intNumberOfMonths))
+                                    decDepreciationValue = decDepreciationValue + If(intMonth = 1, decIniPercentageAmount, 0D) + (initialDepreciationValue / intNumberOfMonths)
                                 Next
                             ElseIf companyOptions.intDepreciationCalculationMethod = 2 Then
                                 'Calculate the number of days since the depreciation from date
@@ -505,6 +508,9 @@ Namespace NorreLio.PalladiumEnterprise
                                 ' So depreciation per day = 0.794520/365 = 0.0022  *  59 = 0.129727
                                 ' 0.0022 because a year has 365 days and  depreciation has been accessed until 01/03/YYYY which is 59 days in a year
                                 decDepreciationValue = (objAsset.decDepreciableValue / intDays) * monthsPart
+                                If decDepreciationValue > objAsset.decDepreciableValue Then
+                                    decDepreciationValue = objAsset.decDepreciableValue
+                                End If
                             End If
                         End If
 
