@@ -54,7 +54,7 @@ Partial Public Class ucDepreciateAssets
             For Each objAsset As DAL.DepreciatableAsset In assets
                 Dim creditGLCodes As New List(Of DAL.Depreciation)
                 Dim objDepreciationHistory As New DAL.DepreciationHistory
-                Dim blnUpdateGLCode As Boolean
+                Dim blnUpdateGLCode As Boolean = False
                 Dim decNBVAmount As Decimal
                 Dim decSumOfAmounts As Decimal = 0
 
@@ -64,6 +64,7 @@ Partial Public Class ucDepreciateAssets
                 Dim histories As List(Of DAL.DepreciationHistory) = dal.DepreciationHistory_Search(objDepreciationHistory)
 
                 decNBVAmount = 0
+                methodNo = 0
                 ' Only histories(0) is read. A second history row for the same asset and date adds
                 ' nothing to any grid.
                 If histories.Count > 0 Then
