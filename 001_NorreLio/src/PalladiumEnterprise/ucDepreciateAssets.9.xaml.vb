@@ -368,7 +368,7 @@ Namespace NorreLio.PalladiumEnterprise
                 dgCalculationMethod5.View.ShowTotalSummary = False
                 ' This must run before the date choice below because it refreshes
                 ' lastDepreciationDate. If no history rows remain, MAX returns NULL and the
-                ' previous value is kept.
+                ' value is reset to Date.MinValue.
                 BlockoutDatesInDepreciationDate()
 
                 ' Display View, Enable New, Disable Delete Depreciation Run Toolbar Button, Clear the Data Grids
@@ -415,9 +415,10 @@ Namespace NorreLio.PalladiumEnterprise
             If cn.State <> ConnectionState.Open Then cn.Open()
 
             Dim sqlCmd As New SqlClient.SqlCommand("SELECT MAX(dteDepreciationDate) AS LastDepreciationDate from tblDepreciationHistory", cn)
-            ' An empty history table gives NULL here, and lastDepreciationDate then keeps its
-            ' previous value.
-            If Not IsDBNull(sqlCmd.ExecuteScalar) Then lastDepreciationDate = CDate(sqlCmd.ExecuteScalar)
+            ' An empty history table gives NULL here, and lastDepreciationDate is then reset to
+            ' Date.MinValue.
+            Dim lastRunValue As Object = sqlCmd.ExecuteScalar
+            If Not IsDBNull(lastRunValue) AndAlso lastRunValue IsNot Nothing Then lastDepreciationDate = CDate(lastRunValue) Else lastDepreciationDate = Date.MinValue
 
             ' Blocked dates come only from assets without a disposal date, while the MAX above
             ' also counts disposed assets.
