@@ -135,7 +135,7 @@ Partial Public Class ucDepreciateAssets
                                 monDiff = months
                             End If
                             For intPeriod As Integer = 1 To monDiff
-                                depreciationAmount += calculatedPercentageValue + (initialAmount / months)
+                                depreciationAmount += If(intPeriod = 1, calculatedPercentageValue, 0) + (initialAmount / months)
                             Next
                         ElseIf companyOptions.intDepreciationCalculationMethod = 2 Then
 
@@ -170,6 +170,9 @@ Partial Public Class ucDepreciateAssets
                             ' days value is 365 × 1.0011 ≈ 365.4. That gives 10,800 / 1827 × 365.4
                             ' = 2,160, so 3,360 in total.
                             depreciationAmount = (calculatedPercentageValue + ((initialAmount / intDays) * days))
+                            If depreciationAmount > asset.DepreciableValue Then
+                                depreciationAmount = asset.DepreciableValue
+                            End If
 
                         End If
                     Else
@@ -394,7 +397,7 @@ Partial Public Class ucDepreciateAssets
                                 monDiff = monthsfd
                             End If
                             For intPeriod As Integer = 1 To monDiff
-                                depreciationAmountfd += calculatedPercentageValuefd + (initialAmount / monthsfd)
+                                depreciationAmountfd += If(intPeriod = 1, calculatedPercentageValuefd, 0) + (initialAmount / monthsfd)
                             Next
                         ElseIf companyOptions.intDepreciationCalculationMethod = 2 Then
 
@@ -420,6 +423,9 @@ Partial Public Class ucDepreciateAssets
 
                             daysfd = daysfd * iDays_OrgPlusOneYear
                             depreciationAmountfd = (calculatedPercentageValuefd + ((initialAmount / intDays) * daysfd))
+                            If depreciationAmountfd > asset.DepreciableValue Then
+                                depreciationAmountfd = asset.DepreciableValue
+                            End If
                         End If
 
                     Else
