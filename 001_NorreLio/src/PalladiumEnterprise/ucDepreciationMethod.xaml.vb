@@ -12,6 +12,8 @@ Public Class ucDepreciationMethod
     ''' </summary>
     Public depreciationYearPercentages As List(Of DepreciationMethodYear)
     Private currentOptions As New CompanyOptions
+    Private lastCalcMethod As Object = Nothing
+    Private restoringCalcMethod As Boolean = False
 
     Private Sub UserControl_Loaded(sender As Object, e As Windows.RoutedEventArgs) Handles Me.Loaded
         dataAccess = New DAL(Settings.mSysVariables.PL_CurrentConnectionString)
@@ -56,6 +58,18 @@ Public Class ucDepreciationMethod
     End Sub
 
     Private Sub calcMethod_Checked(sender As Object, e As Windows.RoutedEventArgs) Handles optCalcStraightLine.Checked, optCalcReducingBalance.Checked, optCalcEqualAllowance.Checked, optCalcImmediateWriteOff.Checked, optCalcPlantMachine.Checked, optCalcDepreciation.Checked
+        If restoringCalcMethod Then Exit Sub
+        ' Reducing balance is refused before anything is cleared, and the previous method is
+        ' checked again so its values and field states stay as they were.
+        If optCalcReducingBalance.IsChecked AndAlso currentOptions.intDepreciationCalculationMethod <> 1 Then
+            restoringCalcMethod = True
+            optCalcReducingBalance.IsChecked = False
+            If lastCalcMethod IsNot Nothing Then lastCalcMethod.IsChecked = True
+            restoringCalcMethod = False
+            Exit Sub
+        End If
+        lastCalcMethod = sender
+
         ' Values are cleared on every method change. The EditValueChanged handlers also run
         ' GoodToGo as these change.
         nudPercentage.Value = 0
@@ -134,11 +148,12 @@ Public Class ucDepreciationMethod
             Exit Sub
         End If
 
-        Dim frmDepreciationMethodYear As New frmDepreciationMethodYear(txtCode.Text, nudNumYears.Value)
-        If frmDepreciationMethodYear.ShowDialog(parentForm) = Windows.Forms.DialogResult.OK Then
-            ' A cancelled year dialog leaves the previous list in place.
-            depreciationYearPercentages = frmDepreciationMethodYear.ucDepreciationMethodYear.depreciationYearPercentages
-        End If
+        Using frmDepreciationMethodYear As New frmDepreciationMethodYear(txtCode.Text, nudNumYears.Value)
+            If frmDepreciationMethodYear.ShowDialog(parentForm) = Windows.Forms.DialogResult.OK Then
+                ' A cancelled year dialog leaves the previous list in place.
+                depreciationYearPercentages = frmDepreciationMethodYear.ucDepreciationMethodYear.depreciationYearPercentages
+            End If
+        End Using
 
     End Sub
 
