@@ -48,15 +48,15 @@ Public Class ucDepreciationMethodYear
       depreciationYearPercentages = dataLayer.DepreciationMethodYears_Search(dmyYear)
 
       ' With no stored rows, intYears rows share 100 evenly, and the default of 1 gives one row of
-      ' 100. With 3 years each row is 33.3333333333333, totalling 99.9999999999999, so OK stays
-      ' disabled until the rows are edited.
+      ' 100. With 3 years the earlier rows are 33.3333333333333 and the last row takes the
+      ' remainder, so the rows total exactly 100.
       If depreciationYearPercentages.Count = 0 Then
         Dim decPercentage As Decimal = 100 / intYears
         For x As Integer = 1 To intYears
           Dim namYear As New DepreciationMethodYear
           namYear.strCode = Me.strDepreciationMethodCode
           namYear.intYearNumber = x
-          namYear.decPercentage = decPercentage
+          namYear.decPercentage = If(x = intYears, 100 - decPercentage * (intYears - 1), decPercentage)
           depreciationYearPercentages.Add(namYear)
         Next
       End If
