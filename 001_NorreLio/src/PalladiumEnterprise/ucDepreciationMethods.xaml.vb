@@ -106,15 +106,16 @@ Partial Public Class ucDepreciationMethods
         If frmNew.ucDepreciationMethod.depreciationYearPercentages.Count = 0 Then
           If method.intCalculationMethod = 4 Then
             Dim intYears As Integer = method.intYears
-            ' This is Double division converted to Decimal. 4 years gives 25 each, and 3 years
-            ' gives 33.3333333333333 each. Zero years gives an infinite Double, the conversion
-            ' throws, and the error goes to the retry path.
-            Dim decPercentage As Decimal = 100 / intYears
+            ' Rounded to the 4 decimals the year rows are stored with. 4 years gives 25 each, and
+            ' 3 years gives 33.3333 to each year but the last, which takes the remainder 33.3334.
+            ' Zero years gives an infinite Double, the conversion throws, and the error goes to
+            ' the retry path.
+            Dim decPercentage As Decimal = Math.Round(100 / intYears, 4)
             For x As Integer = 1 To intYears
               Dim namYear As New DepreciationMethodYear
               namYear.strCode = method.strCode
               namYear.intYearNumber = x
-              namYear.decPercentage = decPercentage
+              namYear.decPercentage = If(x = intYears, 100 - decPercentage * (intYears - 1), decPercentage)
               frmNew.ucDepreciationMethod.depreciationYearPercentages.Add(namYear)
             Next
           End If
@@ -134,6 +135,7 @@ Partial Public Class ucDepreciationMethods
       ErrorDialog.Show(ex, parentForm, False)
       GoTo 100
     End Try
+    frmNew.Dispose()
   End Sub
 
   ''' <summary>
@@ -211,7 +213,7 @@ Partial Public Class ucDepreciationMethods
       Return
     End If
 
-    ' No confirmation is asked here; only the Delete key path asks first. Errors show no message,
+    ' No confirmation is asked here; only the Delete key path asks first. Errors show a message,
     ' and Finally reloads the grid either way.
     Try
       ' Re-reads the method by the selected row's code before deleting it.
@@ -220,6 +222,7 @@ Partial Public Class ucDepreciationMethods
 
       mSystemVariables.MainForm.RefreshAllForms()
     Catch ex As Exception
+      ErrorDialog.Show(ex, parentForm, False)
     Finally
       RefreshForm()
     End Try
