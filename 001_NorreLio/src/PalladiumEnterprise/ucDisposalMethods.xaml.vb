@@ -98,6 +98,7 @@ Partial Public Class ucDisposalMethods
             dal.DisposalMethods_Delete(item.strCode)
             MainForm.RefreshAllForms()
         Catch ex As Exception
+            ErrorDialog.Show(ex, parentForm, False)
         Finally
             ' Reloads the grid whether or not the delete succeeded, so the list matches the stored
             ' data.
