@@ -326,6 +326,11 @@ Public Class ucErrorDialog
                 lblErrorMessage.Text = ErrorObject.Message
                 txtErrorResolve.Text = "An error has occurred while rendering your document for viewing or printing. This error is most often attributed to the external form file being unavailable to load. Please check your forms settings under the main company menu and ensure all your forms are available. If you continue to receive this error, please contact your Palladium Business Partner for assistance."
                 cmdReport.Visibility = Visibility.Hidden
+            Else
+                lblErrorTitle.Text = "General Error"
+                lblErrorMessage.Text = ErrorObject.Message
+                txtErrorResolve.Text = "This is a general error and has no help associated with it. Please read the error message to determine what the next appropriate step is. If you are unsure of this error, please contact your Palladium Business Partner to assist you. Please use the report button to report this error to NorreLio."
+                cmdReport.Visibility = Visibility.Visible
             End If
         ElseIf TypeOf ErrorObject Is CrystalDecisions.Shared.CrystalReportsException Then
             ErrorDialog()
@@ -444,7 +449,7 @@ Public Class ucErrorDialog
             End If
         ElseIf TypeOf ErrorObject Is System.Runtime.InteropServices.COMException Then
             Dim ex As System.Runtime.InteropServices.COMException = ErrorObject
-            ' Only this one COM error code fills the dialog.
+            ' This one COM error code gets email advice; any other code gets the general text.
             If ex.ErrorCode = -2147467259 Then
                 ErrorDialog()
                 lblErrorTitle.Text = "Email Error"
@@ -452,6 +457,12 @@ Public Class ucErrorDialog
                 txtErrorResolve.Text = "This error can occur when Outlook contains an open Dialog Box."
                 cmdReport.Visibility = Visibility.Visible
                 Exit Sub
+            Else
+                ErrorDialog()
+                lblErrorTitle.Text = "General Error"
+                lblErrorMessage.Text = ErrorObject.Message
+                txtErrorResolve.Text = "This is a general error and has no help associated with it. Please read the error message to determine what the next appropriate step is. If you are unsure of this error, please contact your Palladium Business Partner to assist you. Please use the report button to report this error to NorreLio."
+                cmdReport.Visibility = Visibility.Visible
             End If
         ElseIf TypeOf ErrorObject Is Exception Then
             ErrorDialog()
