@@ -98,8 +98,8 @@ Public Class ucFingerprintNavigator
 
     ''' <summary>
     ''' Later blocks override earlier ones. IsShowOperation runs after the count rules, and the
-    ''' ten-scan cap runs last, so at ten scans Delete is enabled even when IsShowOperation is
-    ''' False.
+    ''' ten-scan cap runs last, so at ten scans Delete is enabled only when IsShowOperation is
+    ''' True.
     ''' </summary>
     Public Sub showHideControls()
 
@@ -175,8 +175,8 @@ Public Class ucFingerprintNavigator
         If MultipleImageValue.Count = 10 Then ' Allow max 10 image
             AddButton.IsEnabled = False
             AddButton.Opacity = 0.5
-            DeleteImageButton.IsEnabled = True
-            DeleteImageButton.Opacity = 1
+            DeleteImageButton.IsEnabled = IsShowOperation
+            DeleteImageButton.Opacity = If(IsShowOperation, 1.0, 0.5)
         End If
 
 
@@ -306,6 +306,7 @@ Public Class ucFingerprintNavigator
 
             Loop
 
+            FPMContact.Dispose()
             ' The tool's output files are read from the Palladium folder under the user's roaming
             ' AppData.
             Dim pallFilePath As String = appData & "\Palladium\" & pallFile
@@ -358,6 +359,8 @@ Public Class ucFingerprintNavigator
                             ImgWidth = Convert.ToInt32(settingFileReader.ReadLine)
                         ElseIf i = 2 Then
                             ImgHieght = Convert.ToInt32(settingFileReader.ReadLine)
+                        ElseIf i > 2 Then
+                            settingFileReader.ReadLine()
                         End If
                         i = i + 1
                     End While
@@ -372,6 +375,8 @@ Public Class ucFingerprintNavigator
                         tempBox.Image.Save(pngStream, System.Drawing.Imaging.ImageFormat.Png)
                         pngByteArr = pngStream.ToArray
                     End Using
+                    tempBox.Image.Dispose()
+                    tempBox.Dispose()
                     ' Clears every other default so the new scan is the only default.
                     If MultipleImageValue IsNot Nothing AndAlso MultipleImageValue.Count > 0 Then
                         For Each item In MultipleImageValue
@@ -385,20 +390,21 @@ Public Class ucFingerprintNavigator
                     imagedetail.ImageID = 0
                     imagedetail.F1TemplateByte = TempData1
                     imagedetail.F2TemplateByte = TempData2
-                    ' The first scan in an empty list always gets 1 and does not advance
-                    ' maxImageid. With maxImageid at 58, the next two adds get 58 and 59.
+                    ' The first scan in an empty list always gets 1 and leaves maxImageid at 2
+                    ' or more. With maxImageid at 58, the next two adds get 58 and 59.
                     If MultipleImageValue.Count > 0 Then
                         imagedetail.TempImageID = maxImageid
                         maxImageid = maxImageid + 1
                     Else
                         imagedetail.TempImageID = 1
+                        maxImageid = Math.Max(maxImageid, 2)
                     End If
 
 
                     MultipleImageValue.Add(imagedetail)
                     CurrentImageByte = MultipleImageValue.LastOrDefault.ImageByte
                     CurrentImageID = MultipleImageValue.LastOrDefault.TempImageID
-                    i = i + 1
+                    i = MultipleImageValue.Count - 1
                     TextBoxImageCount.Text = MultipleImageValue.Count.ToString()
                     TextBlockCountOfImage.Text = "of " & MultipleImageValue.Count.ToString()
                 End If
@@ -413,9 +419,11 @@ Public Class ucFingerprintNavigator
     Function byteArrayToImage(ByVal byteArrayIn As Byte()) As Drawing.Image
         Using ms = New MemoryStream(byteArrayIn)
             ms.Flush()
-            Dim returnImage As Image = Drawing.Image.FromStream(ms)
+            Using sourceImage As Image = Drawing.Image.FromStream(ms)
+                Dim returnImage As Image = New Bitmap(sourceImage)
 
-            Return returnImage
+                Return returnImage
+            End Using
         End Using
     End Function
     ''' <summary>
@@ -442,13 +450,14 @@ Public Class ucFingerprintNavigator
             maxImageid = maxImageid + 1
         Else
             newElement.TempImageID = 1
+            maxImageid = Math.Max(maxImageid, 2)
         End If
         MultipleImageValue.Add(newElement)
         CurrentImageByte = MultipleImageValue.LastOrDefault.ImageByte
         CurrentImageID = MultipleImageValue.LastOrDefault.TempImageID
 
         ImageMain.Source = ByteToImage(MultipleImageValue.LastOrDefault.ImageByte)
-        i = i + 1
+        Me.i = MultipleImageValue.Count - 1
         TextBoxImageCount.Text = MultipleImageValue.Count.ToString()
         TextBlockCountOfImage.Text = "of " & MultipleImageValue.Count.ToString()
         showHideControls()
