@@ -1000,9 +1000,8 @@ Public Class ucGLAccountSegmentSetups
                         objAccountNew.bitLinkDelAdvice = False
                         objAccountNew.bitLinkWIP = False
                         objAccountNew.bitLinkManStandardCost = False
-                        dal.Account_Save(objAccountNew)
-                        ' These checks run after Account_Save, so an account that fails them is
-                        ' already stored. The exception ends the loop: later accounts are not
+                        ' These checks run before Account_Save, so an account that fails them is
+                        ' not stored. The exception ends the loop: later accounts are not
                         ' created and the success message is not shown.
                         If objAccount.bitRecon = True Then
                             Select Case objAccount.intAccType
@@ -1019,6 +1018,7 @@ Public Class ucGLAccountSegmentSetups
                                     Throw New ArgumentException("Only Revenue and Expense Accounts can be set for budgeting.")
                             End Select
                         End If
+                        dal.Account_Save(objAccountNew)
 
                         ' The last-year row is added only when absent, so running this again for
                         ' an existing number does not duplicate it.
@@ -1268,8 +1268,10 @@ Public Class ucGLAccountSegmentSetups
             'Get Segment detail for current segment
             clCommonFunctions.GetSegmentFormatDetailsThroughSegmentId(dal, segmentId, objGLSegmentFormatSetup, strSegmentName, intSegmentLength, intSegmentFormat)
 
-            ' Requires a named segment, a length of 0 or more, a format above 0 and bitIsUsed on
-            ' the format row. Anything else gets the conversion message.
+            ' The call's parameters run name, format, length, so intSegmentLength holds the format
+            ' and intSegmentFormat the length. This requires a named segment, a format of 0 or
+            ' more, a length above 0 and bitIsUsed on the format row. Anything else gets the
+            ' conversion message.
             If Not String.IsNullOrWhiteSpace(strSegmentName) AndAlso intSegmentLength >= 0 AndAlso intSegmentFormat > 0 AndAlso objGLSegmentFormatSetup.bitIsUsed Then
                 ' Codes are saved before the builder dialogs open and stay saved even if the user
                 ' cancels them.
@@ -1466,20 +1468,32 @@ Public Class ucGLAccountSegmentSetups
 
                 If segmentId = 1 Then
 
+                    Dim bitOpenedHere As Boolean = False
                     If cn.State <> ConnectionState.Open Then
                         cn.Open()
+                        bitOpenedHere = True
                     End If
 
                     ' Segment 1 codes are read as integers and must lie between the lowest
                     ' intGLNumberFrom and the highest intGLNumberTo in tblAccountsLegend. E.g.
                     ' with a range of 1000 to 5999, both 0999 and 6000 are rejected.
-                    Dim myCmd As New SqlClient.SqlCommand("SELECT MIN(intGLNumberFrom) FROM tblAccountsLegend", cn)
-                    Dim objValue1 As Object = myCmd.ExecuteScalar
-                    Dim intMinTotal As Integer = CType(objValue1, Integer)
+                    Dim intMinTotal As Integer
+                    Dim intMaxTotal As Integer
+                    Try
+                        Using myCmd As New SqlClient.SqlCommand("SELECT MIN(intGLNumberFrom) FROM tblAccountsLegend", cn)
+                            Dim objValue1 As Object = myCmd.ExecuteScalar
+                            intMinTotal = CType(objValue1, Integer)
+                        End Using
 
-                    Dim myCmd1 As New SqlClient.SqlCommand("SELECT MAX(intGLNumberTo) FROM tblAccountsLegend", cn)
-                    Dim objValue2 As Object = myCmd1.ExecuteScalar
-                    Dim intMaxTotal As Integer = CType(objValue2, Integer)
+                        Using myCmd1 As New SqlClient.SqlCommand("SELECT MAX(intGLNumberTo) FROM tblAccountsLegend", cn)
+                            Dim objValue2 As Object = myCmd1.ExecuteScalar
+                            intMaxTotal = CType(objValue2, Integer)
+                        End Using
+                    Finally
+                        If bitOpenedHere Then
+                            cn.Close()
+                        End If
+                    End Try
 
                     If CType(newStrCode, Integer) < intMinTotal OrElse CType(newStrCode, Integer) > intMaxTotal Then
                         e.IsValid = False
