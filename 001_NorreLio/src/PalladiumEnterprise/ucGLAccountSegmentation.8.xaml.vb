@@ -79,7 +79,7 @@ Namespace NorreLio.PalladiumEnterprise
                             ' dialog, and the new length is kept only when that dialog returns OK.
                             If CInt(nudLength1.Text) > objGLSegmentFormatSetup.intSeg1Length Then
                                 Dim Setvalue As Integer = nudLength1.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 ' The new length is passed twice, once as the text and once as the
                                 ' converted Integer. The current format index, the segment name
                                 ' and the full segment string as shown on screen go with it.
@@ -91,6 +91,7 @@ Namespace NorreLio.PalladiumEnterprise
                                 Else
                                     nudLength1.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg1Length)
                                 End If
+                                End Using
                             End If
                         Else
                             ' A new segment is added only when the saved slot is entirely empty
@@ -136,7 +137,7 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength2.Text) > objGLSegmentFormatSetup.intSeg2Length Then
                                 Dim Setvalue As Integer = nudLength2.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(2, nudLength2.Text, cboFormat2.SelectedIndex, txtSegment2.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
@@ -144,6 +145,7 @@ Namespace NorreLio.PalladiumEnterprise
                                 Else
                                     nudLength2.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg2Length)
                                 End If
+                                End Using
                             End If
                         Else
                             Dim canAdd As Boolean? = If(String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg2Name) AndAlso objGLSegmentFormatSetup.intSeg2Format < 0 AndAlso objGLSegmentFormatSetup.intSeg2Length = 0 AndAlso isFormatUsed, chkSegment2.IsChecked, False)
@@ -170,13 +172,14 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength3.Text) > objGLSegmentFormatSetup.intSeg3Length Then
                                 Dim Setvalue As Integer = nudLength3.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(3, nudLength3.Text, cboFormat3.SelectedIndex, txtSegment3.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
                                 Else
                                     nudLength3.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg3Length)
                                 End If
+                                End Using
                             End If
                         Else
                             Dim canAdd As Boolean? = If(String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg3Name) AndAlso objGLSegmentFormatSetup.intSeg3Format < 0 AndAlso objGLSegmentFormatSetup.intSeg3Length = 0 AndAlso isFormatUsed, chkSegment3.IsChecked, False)
@@ -203,13 +206,14 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength4.Text) > objGLSegmentFormatSetup.intSeg4Length Then
                                 Dim Setvalue As Integer = nudLength4.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(4, nudLength4.Text, cboFormat4.SelectedIndex, txtSegment4.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
                                 Else
                                     nudLength4.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg4Length)
                                 End If
+                                End Using
                             End If
                         Else
                             Dim canAdd As Boolean? = If(String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg4Name) AndAlso objGLSegmentFormatSetup.intSeg4Format < 0 AndAlso objGLSegmentFormatSetup.intSeg4Length = 0 AndAlso isFormatUsed, chkSegment4.IsChecked, False)
@@ -236,12 +240,13 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength5.Text) > objGLSegmentFormatSetup.intSeg5Length Then
                                 Dim Setvalue As Integer = nudLength5.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(5, nudLength5.Text, cboFormat5.SelectedIndex, txtSegment5.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
                                 Else
                                     nudLength5.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg5Length)
                                 End If
+                                End Using
                             End If
 
                         Else
@@ -269,12 +274,13 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength6.Text) > objGLSegmentFormatSetup.intSeg6Length Then
                                 Dim Setvalue As Integer = nudLength6.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(6, nudLength6.Text, cboFormat6.SelectedIndex, txtSegment6.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
                                 Else
                                     nudLength6.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg6Length)
                                 End If
+                                End Using
                             End If
                         Else
                             Dim canAdd As Boolean? = If(String.IsNullOrWhiteSpace(objGLSegmentFormatSetup.strSeg6Name) AndAlso objGLSegmentFormatSetup.intSeg6Format < 0 AndAlso objGLSegmentFormatSetup.intSeg6Length = 0 AndAlso isFormatUsed, chkSegment6.IsChecked, False)
@@ -301,13 +307,14 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength7.Text) > objGLSegmentFormatSetup.intSeg7Length Then
                                 Dim Setvalue As Integer = nudLength7.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(7, nudLength7.Text, cboFormat7.SelectedIndex, txtSegment7.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
                                 Else
                                     nudLength7.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg7Length)
                                 End If
+                                End Using
                             End If
 
                         Else
@@ -335,13 +342,14 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength8.Text) > objGLSegmentFormatSetup.intSeg8Length Then
                                 Dim Setvalue As Integer = nudLength8.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(8, nudLength8.Text, cboFormat8.SelectedIndex, txtSegment8.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
                                 Else
                                     nudLength8.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg8Length)
                                 End If
+                                End Using
                             End If
 
                         Else
@@ -369,13 +377,14 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength9.Text) > objGLSegmentFormatSetup.intSeg9Length Then
                                 Dim Setvalue As Integer = nudLength9.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(9, nudLength9.Text, cboFormat9.SelectedIndex, txtSegment9.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
                                 Else
                                     nudLength9.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg9Length)
                                 End If
+                                End Using
                             End If
 
                         Else
@@ -405,13 +414,14 @@ Namespace NorreLio.PalladiumEnterprise
                             End If
                             If CInt(nudLength10.Text) > objGLSegmentFormatSetup.intSeg10Length Then
                                 Dim Setvalue As Integer = nudLength10.Text
-                                Dim objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
+                                Using objfrmUpdate As New frmGLSegmentCodeAndAccountsUpdate()
                                 objfrmUpdate.ucGLSegmentCodeAndAccountsUpdate.Open(10, nudLength10.Text, cboFormat10.SelectedIndex, txtSegment10.Text, Setvalue, txtSegmentString.Text)
                                 If objfrmUpdate.ShowDialog() = Forms.DialogResult.OK Then
 
                                 Else
                                     nudLength10.Text = Convert.ToString(objGLSegmentFormatSetup.intSeg10Length)
                                 End If
+                                End Using
                             End If
 
                         Else
