@@ -514,6 +514,7 @@ Public Class ucGLSegmentCodeAndAccountsUpdate
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As System.Windows.RoutedEventArgs)
+        If IsNothing(parentForm) Then Exit Sub
         Me.parentForm.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.parentForm.Close()
     End Sub
