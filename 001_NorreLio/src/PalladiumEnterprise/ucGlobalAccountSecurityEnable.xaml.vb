@@ -300,11 +300,11 @@ Public Class ucGlobalAccountSecurityEnable
                     ' "100-20-300" with the second segment at index 2 compares "20".
                     Dim listSegFormats = objGlActItem.intGLNumber.Split("-")
                     If isSelectOptionAddInSegmentCombobox Then
-                        If listSegFormats(cboSegment.SelectedIndex - 1).Equals(strSelectedSegCode) Then
+                        If cboSegment.SelectedIndex - 1 >= 0 AndAlso cboSegment.SelectedIndex - 1 < listSegFormats.Length AndAlso listSegFormats(cboSegment.SelectedIndex - 1).Equals(strSelectedSegCode) Then
                             objSegmentAccountsToShow.Add(objGlActItem)
                         End If
                     Else
-                        If listSegFormats(cboSegment.SelectedIndex).Equals(strSelectedSegCode) Then
+                        If cboSegment.SelectedIndex >= 0 AndAlso cboSegment.SelectedIndex < listSegFormats.Length AndAlso listSegFormats(cboSegment.SelectedIndex).Equals(strSelectedSegCode) Then
                             objSegmentAccountsToShow.Add(objGlActItem)
                         End If
                     End If
