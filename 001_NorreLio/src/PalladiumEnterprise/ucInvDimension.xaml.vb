@@ -43,7 +43,9 @@ Public Class ucInvDimension
 
     Private Sub Cancel_Button_Click(sender As Object, e As RoutedEventArgs) Handles Cancel_Button.Click
         ClearForm()
-        parentForm.Close()
+        If parentForm IsNot Nothing Then
+            parentForm.Close()
+        End If
     End Sub
 End Class
 End Namespace
