@@ -57,6 +57,7 @@ Partial Public Class ucInvDimensions
         Catch ex As Exception
             ErrorDialog.Show(ex, parentForm, False)
         End Try
+        f.Dispose()
     End Sub
 
     Private Sub mnuEdit_Click(sender As Object, e As RoutedEventArgs) Handles mnuEdit.Click
@@ -75,6 +76,7 @@ Partial Public Class ucInvDimensions
             End Try
             Exit Do
         Loop
+        f.Dispose()
 
     End Sub
 
@@ -83,9 +85,9 @@ Partial Public Class ucInvDimensions
         Try
             MainForm.RefreshAllForms()
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, parentForm, False)
         Finally
-            ' Runs in VPN mode even when RefreshAllForms throws, and that error is not reported.
+            ' Runs in VPN mode even when RefreshAllForms throws; that error is shown first.
             If Global.NorreLio.Palladium.Common.Settings.mSysVariables.PL_VPNModeOn Then RefreshForm() 'after delete, even if there is vpn, we need to refresh data in control
         End Try
     End Sub
