@@ -92,10 +92,11 @@ Partial Public Class ucRptBudgetBalanceSheet
         End If
 
         ' The budget amounts cover 12 periods, so later finish periods are rejected. This return
-        ' runs before the Try, so the connection stays untouched and myDataSet keeps its previous
-        ' contents.
+        ' runs before the Try, so the connection stays untouched, and myDataSet is emptied so the
+        ' caller sees no rows.
         If ivBudgetFinish > 12 Then
             System.Windows.Forms.MessageBox.Show("Budget Reports only allow 12 periods.", System.Windows.Forms.Application.ProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
+            myDataSet = New dsBudgetBalSheet
             Return
         End If
 
@@ -317,7 +318,7 @@ Partial Public Class ucRptBudgetBalanceSheet
             Dim strList = ""
             For Each col As DataRow In myDataSet.tblBudgetBalSheet.Rows
                 If myDataSet.tblBudgetBalSheet.Rows.IndexOf(col) = 0 Then
-                    strList = strList & "'0," & CStr(col.Item(0)) & ","
+                    strList = strList & "'0," & CStr(col.Item(0)) & If(myDataSet.tblBudgetBalSheet.Rows.Count = 1, "'", ",")
                 ElseIf myDataSet.tblBudgetBalSheet.Rows.IndexOf(col) = myDataSet.tblBudgetBalSheet.Rows.Count - 1 Then
                     strList = strList & CStr(col.Item(0)) & "'"
                 Else
@@ -346,6 +347,7 @@ Partial Public Class ucRptBudgetBalanceSheet
             Next
 
         Catch ex As Exception
+            myDataSet = New dsBudgetBalSheet
             Dim errDialog As New DXChildErrorDialog
             errDialog.Show(ex, False)
             errDialog.ShowDialog()
@@ -694,6 +696,7 @@ Partial Public Class ucRptBudgetBalanceSheet
             dtpFinish.MaxValue = mSystemVariables.PL_MaxDate
             ' Selecting the first year raises cboHistoryYear_SelectedIndexChanged, which sets
             ' uidYearID and the date limits.
+            cboHistoryYear.SelectedIndex = -1
             cboHistoryYear.SelectedIndex = 0
             cboHistoryYear.IsEnabled = True
         End If
@@ -717,8 +720,8 @@ Partial Public Class ucRptBudgetBalanceSheet
                     objDal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
                 End If
 
-                ' Only the last returned row's ID and dates remain in effect. Errors are ignored,
-                ' leaving the limits at the wide system range.
+                ' Only the last returned row's ID and dates remain in effect. Errors are shown and
+                ' clear uidYearID, leaving the limits at the wide system range.
                 Dim dbQuery As DataTable = objDal.ucRptBusinessLogicHistoryYear_4(cboHistoryYear.Text)
                 For i As Integer = 0 To dbQuery.Rows.Count - 1 Step 1
                     uidYearID = dbQuery.Rows(i).Item(0)
@@ -736,6 +739,10 @@ Partial Public Class ucRptBudgetBalanceSheet
                     dtpFinish.EditValue = CDate(dbQuery.Rows(i).Item(2))
                 Next
             Catch ex As Exception
+                uidYearID = System.Guid.Empty
+                Dim errDialog As New DXChildErrorDialog
+                errDialog.Show(ex, False)
+                errDialog.ShowDialog()
             Finally
                 Try
                     If mSystemVariables.cn.State Then mSystemVariables.cn.Close()
