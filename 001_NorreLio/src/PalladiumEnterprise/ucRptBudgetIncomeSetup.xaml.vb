@@ -117,10 +117,12 @@ Public Class ucRptBudgetIncomeSetup
             position1 = FiscalPeriodLY(dtpFinishBudget.DateTime)
         End If
 
-        ' Only the finish period is tested against 12. Returning here leaves myDataSet and aReport
-        ' as they were from the previous run, and callers carry on with them.
+        ' Only the finish period is tested against 12. Returning here leaves a fresh, empty
+        ' myDataSet and aReport, so callers find no rows from the previous run.
         If position1 > 12 Then
             System.Windows.Forms.MessageBox.Show("Budget Reports only allow 12 periods.", System.Windows.Forms.Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            aReport = New arBudgetIncome
+            myDataSet = New dsBudgetIncome
             Exit Sub
         End If
 
@@ -491,7 +493,7 @@ Public Class ucRptBudgetIncomeSetup
                                 blnRemove = True
                             End If
                         Case Else
-                            If CInt(row(7)) = 4 Then
+                            If CInt(row(2)) = 4 Then
 
 
                                 If chkShowOIAsGP.IsChecked = True Then
@@ -502,7 +504,7 @@ Public Class ucRptBudgetIncomeSetup
                                         blnRemove = True
                                     End If
                                 Else
-                                    If CInt(row(6)) = 30 Then
+                                    If CInt(row(7)) = 30 Then
                                         If bMHGeneral = False Then
                                             bMHGeneral = True
                                             blnRemove = False
