@@ -60,7 +60,7 @@ Partial Public Class ucRptBudgets
                 If p = 0 Then
                     ' Builds one quoted list bracketed by zeros, e.g. accounts 1000, 2000, 3000
                     ' give "'0,1000,2000,3000,0'".
-                    strGLNumbers = strGLNumbers & "'0," & GLNumber.intGLNumber & ","
+                    strGLNumbers = strGLNumbers & "'0," & GLNumber.intGLNumber & If(p = lvwAccounts.SelectedItems.Count - 1, ",0'", ",")
                 ElseIf p = lvwAccounts.SelectedItems.Count - 1 Then
                     strGLNumbers = strGLNumbers & GLNumber.intGLNumber & ",0'"
                 Else
@@ -126,6 +126,9 @@ Partial Public Class ucRptBudgets
             GoodToGo()
 
         Catch ex As Exception
+            Dim frm As New DXChildErrorDialog
+            frm.Show(ex)
+            frm.ShowDialog()
         Finally
         End Try
     End Sub
