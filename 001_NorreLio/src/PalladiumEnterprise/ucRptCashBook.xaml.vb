@@ -58,8 +58,8 @@ Public Class ucRptCashBook
             Dim dt As DataTable = objDal.ucRptCashBookLoadQuery_Final(Filter, FilterDesc, optBankCurrency.IsChecked.Value, optCurrentYear.IsChecked.Value, optPreviousYear.IsChecked.Value, optHistoryYear.IsChecked.Value, Me.uidYearID, dtpStart.DateTime, dtpFinish.DateTime)
             For i As Integer = 0 To dt.Rows.Count - 1
                 ' Columns are copied by position, so the query's column order must match
-                ' tblCashBook. A DBNull in any cast column throws, and the rows added so far stay
-                ' in myDataSet.
+                ' tblCashBook. A DBNull in any cast column throws, and the Catch then leaves
+                ' myDataSet empty.
                 Dim dRow As DataRow = myDataSet.tblCashBook.Rows.Add()
                 dRow.Item(0) = dt.Rows(i).Item(0) 'account
                 dRow.Item(1) = CDate(dt.Rows(i).Item(1)) 'date
@@ -73,6 +73,7 @@ Public Class ucRptCashBook
             Next
 
         Catch ex As Exception
+            myDataSet = New dsCashBook
             Dim dialog As New DXChildErrorDialog
             dialog.Show(ex, False)
             dialog.ShowDialog()
@@ -113,12 +114,12 @@ Public Class ucRptCashBook
 
             Dim clsaccountsecurity As New clAcctSecurity
 
-            Dim dt As DataTable = objDal.ucRptCashBookRefreshForm_1(clsaccountsecurity.GLAccountAccess("", ""), chkInactive.IsChecked.Value, optCurrentYear.IsChecked.Value, optPreviousYear.IsChecked.Value, optHistoryYear.IsChecked.Value, Me.uidYearID, mSystemVariables.PL_oCurrentUser.UserName, txtSearch.Text)
+            Dim dt As DataTable = objDal.ucRptCashBookRefreshForm_1(clsaccountsecurity.GLAccountAccess("", ""), chkInactive.IsChecked.Value, optCurrentYear.IsChecked.Value, optPreviousYear.IsChecked.Value, optHistoryYear.IsChecked.Value, Me.uidYearID, mSystemVariables.PL_oCurrentUser.UserName, If(optSearch.IsChecked = True, txtSearch.Text, ""))
             ' go through all the accounts that might have journal entries,
             For i As Integer = 0 To dt.Rows.Count - 1
                 ' Rows are kept when column 2 is zero, or when it is positive and column 3 is not
                 ' empty. Negative values in column 2 are always dropped.
-                If CInt(dt.Rows(i).Item(2)) = 0 Or (CInt(dt.Rows(i).Item(2)) > 0 And CStr(dt.Rows(i).Item(3)) <> "") Then
+                If CInt(dt.Rows(i).Item(2)) = 0 OrElse (CInt(dt.Rows(i).Item(2)) > 0 AndAlso CStr(dt.Rows(i).Item(3)) <> "") Then
                     Dim mLgacct As New clsGridControlClassCashBook
                     mLgacct.intGLNumber = CStr(dt.Rows(i).Item(0))
                     mLgacct.strDesc = CStr(dt.Rows(i).Item(1))
@@ -126,11 +127,13 @@ Public Class ucRptCashBook
                 End If
             Next
             Me.lvwAccounts.ItemsSource = lstGridControlCashBook
-            ' Errors jump past this call to the empty Catch, so OK keeps its previous state.
+            ' Errors jump past this call to the Catch, so OK keeps its previous state.
             GoodToGo()
 
         Catch ex As Exception
-
+            Dim dialog As New DXChildErrorDialog
+            dialog.Show(ex, False)
+            dialog.ShowDialog()
         Finally
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
@@ -441,6 +444,10 @@ Public Class ucRptCashBook
                     dtpFinish.EditValue = CDate(dt.Rows(i).Item(2))
                 Next
             Catch ex As Exception
+                Me.uidYearID = System.Guid.Empty
+                Dim dialog As New DXChildErrorDialog
+                dialog.Show(ex, False)
+                dialog.ShowDialog()
             Finally
                 Try
                     If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
