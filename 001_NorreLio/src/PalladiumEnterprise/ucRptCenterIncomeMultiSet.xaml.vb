@@ -22,7 +22,7 @@ Partial Public Class ucRptCenterIncomeMultiSet
 
     ''' <summary>
     ''' Reloads the centre list for the path in txtLoc, which holds up to four levels separated by
-    ''' "\". Any error here is swallowed and leaves the grid empty.
+    ''' "\". Any error here is reported and leaves the grid empty.
     ''' </summary>
     Private Sub RefreshForm()
         Try
@@ -67,6 +67,9 @@ Partial Public Class ucRptCenterIncomeMultiSet
             ' The list was replaced above, so the state of OK is re-evaluated.
             GoodToGo()
         Catch ex As Exception
+            Dim frm As New DXChildErrorDialog
+            frm.Show(ex, False)
+            frm.ShowDialog()
         Finally
 
         End Try
@@ -325,6 +328,7 @@ Partial Public Class ucRptCenterIncomeMultiSet
             ' Changing year resets the drill-down path to the top level before the list is
             ' reloaded.
             Me.txtLoc.Clear()
+            Me.cmdOpen.IsEnabled = True
             Me.RefreshForm()
         End If
     End Sub
@@ -337,6 +341,7 @@ Partial Public Class ucRptCenterIncomeMultiSet
             Me.dtpAsAt.MaxValue = dteMaxJourDateLY
             Me.dtpAsAt.EditValue = dteMaxJourDateLY
             Me.txtLoc.Clear()
+            Me.cmdOpen.IsEnabled = True
             Me.RefreshForm()
         End If
     End Sub
