@@ -88,7 +88,9 @@ Public Class ucRptCenterIncomeSetup
             ' The list was just replaced, so OK is checked again against the current selection.
             GoodToGo()
         Catch ex As Exception
-
+            Dim myDialog As New DXChildErrorDialog()
+            myDialog.Show(ex, False)
+            myDialog.ShowDialog()
         End Try
     End Sub
 
@@ -181,7 +183,7 @@ Public Class ucRptCenterIncomeSetup
                                                         strDepartment, strDivision, strSubDivision, strCost2)
                 For i As Integer = 0 To tblData.Rows.Count - 1
                     ' A DBNull in any copied column makes its conversion throw. The catch then
-                    ' reports it, leaving the rows added so far in the dataset.
+                    ' reports it and discards the rows added so far.
                     If CInt(tblData(i)(1)) >= 4 Then
                         Dim aRow As DataRow = myDataSet.tblCenterAlloc.Rows.Add
                         aRow(0) = CStr(tblData(i)(0))
@@ -198,7 +200,8 @@ Public Class ucRptCenterIncomeSetup
             End If
         Catch ex As Exception
             ' LoadQuery swallows the error after this dialog. A caller such as OK_Button_Click
-            ' then goes on with whatever myDataSet holds at that point.
+            ' then goes on with an empty dataset of the selected report type.
+            myDataSet = If(optSummary.IsChecked = True, CObj(New dsCenterIncomeSum), New dsCenterIncome)
             Dim myDialog As New DXChildErrorDialog()
             myDialog.Show(ex, False)
             myDialog.ShowDialog()
@@ -450,6 +453,7 @@ Public Class ucRptCenterIncomeSetup
             dtpFinish.EditValue = dteMaxJourDate
             ' The drill path belongs to the previous year choice, so it restarts at the top level.
             txtLoc.Clear()
+            cmdOpen.IsEnabled = True
             RefreshForm()
         End If
 
@@ -469,6 +473,7 @@ Public Class ucRptCenterIncomeSetup
             dtpStart.EditValue = mSysVariables.dteLYStarted
             dtpFinish.EditValue = dteMaxJourDateLY
             txtLoc.Clear()
+            cmdOpen.IsEnabled = True
             RefreshForm()
         End If
     End Sub
