@@ -73,6 +73,9 @@ Partial Public Class ucRptCentersCompareSetup
             GoodToGo()
         Catch ex As Exception
             'Oops
+            Dim myChildErrorDialog As New DXChildErrorDialog
+            myChildErrorDialog.Show(ex, False)
+            myChildErrorDialog.ShowDialog()
         End Try
     End Sub
     ''' <summary>
@@ -100,6 +103,7 @@ Partial Public Class ucRptCentersCompareSetup
         ' Only the finish period is checked against the 12 period limit.
         If intBudgetFinishPeriod > 12 Then
             MessageBox.Show("Budget Reports only allow 12 periods.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation)
+            myDataSet = New dsCentersCompare
             Exit Sub
         End If
         Try
@@ -154,6 +158,7 @@ Partial Public Class ucRptCentersCompareSetup
                 End If
             Next i
         Catch ex As Exception
+            myDataSet = New dsCentersCompare
             Dim myChildErrorDialog As New DXChildErrorDialog
             myChildErrorDialog.Show(ex, False)
             myChildErrorDialog.ShowDialog()
@@ -350,7 +355,7 @@ Partial Public Class ucRptCentersCompareSetup
         GoodToGo()
     End Sub
     Private Sub lvwAccounts_MouseDoubleClick(sender As Object, e As MouseButtonEventArgs) Handles lvwAccounts.MouseDoubleClick
-        Me.cmdOpen.RaiseEvent(New RoutedEventArgs(ButtonBase.ClickEvent))
+        If Me.cmdOpen.IsEnabled Then Me.cmdOpen.RaiseEvent(New RoutedEventArgs(ButtonBase.ClickEvent))
     End Sub
     Private Sub lvwAccounts_SelectedItemChanged(sender As Object, e As SelectedItemChangedEventArgs) Handles lvwAccounts.SelectedItemChanged
         GoodToGo()
