@@ -112,6 +112,7 @@ Class ucRptContractExpiryReport
             End Using
 
         Catch ex As Exception
+            myDataSet = Nothing
             Dim message As New DXChildErrorDialog
             message.Show(ex, False)
             message.ShowDialog()
@@ -153,6 +154,7 @@ Class ucRptContractExpiryReport
             IsLoading = True
 
             LoadQuery()
+            If myDataSet Is Nothing Then Exit Sub
 
             ' An empty result is raised as an exception, so the catch below shows it and no viewer
             ' is opened.
