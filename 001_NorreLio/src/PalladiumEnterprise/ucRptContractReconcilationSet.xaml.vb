@@ -346,7 +346,7 @@ Public Class ucRptContractReconcilationSet
                 aReport.DecimalPlaces.Value = CStr(mSystemVariables.PL_CurrencyDecimal)
 
                 'Launch Viewer
-                aViewer.LoadDocument(aReport)
+                vvReport.LoadDocument(aReport)
 
             Catch exp As Exception
 
@@ -384,7 +384,7 @@ Public Class ucRptContractReconcilationSet
 
     Sub CallRptViewer()
 
-        Dim OptionsForm As frmRptContractReconcilation = New frmRptContractReconcilation
+        OptionsForm = New frmRptContractReconcilation
 
         OptionsForm.UcRptContractReconcilation1.IsRedo = True
 
