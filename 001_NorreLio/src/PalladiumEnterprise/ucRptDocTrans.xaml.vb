@@ -135,6 +135,8 @@ Public Class ucRptDocTrans
             Dim form As New DXChildErrorDialog
             form.Show(oExcept, False)
             form.ShowDialog()
+            ' Drop the rows copied before the failure so the caller sees an empty result.
+            myDataSet.Clear()
 
         Finally
             Try
