@@ -426,6 +426,7 @@ Public Class ucRptGLGeneralDpt
             End If
 
         Catch ex As System.Exception
+            If IsLoading Then Throw
             Dim child = New DXChildErrorDialog
             child.Show(ex, False)
             child.ShowDialog()
