@@ -58,8 +58,8 @@ Partial Public Class ucRptGeneral
             For x As Integer = 0 To dtbGL.Rows.Count - 1
                 ' A row is listed when column 2 is 0, or when it is above 0 and column 3 is not
                 ' empty.
-                If CInt(dtbGL.Rows(x).Item(2)) = 0 Or
-                  (CInt(dtbGL.Rows(x).Item(2)) > 0 And CStr(dtbGL.Rows(x).Item(3)) <> "") Then
+                If CInt(dtbGL.Rows(x).Item(2)) = 0 OrElse
+                  (CInt(dtbGL.Rows(x).Item(2)) > 0 AndAlso CStr(dtbGL.Rows(x).Item(3)) <> "") Then
                     Dim objBankRecEntry As New ClsGridControlClassGeneral
                     objBankRecEntry.intGLNumber = CStr(dtbGL.Rows(x).Item(0))
                     objBankRecEntry.strDesc = CStr(dtbGL.Rows(x).Item(1))
@@ -70,6 +70,9 @@ Partial Public Class ucRptGeneral
             ' OK is re-evaluated after the list is rebuilt.
             GoodToGo()
         Catch ex As Exception
+            Dim objNewEr As New DXChildErrorDialog
+            objNewEr.Show(ex, False)
+            objNewEr.ShowDialog()
 
         Finally
             Try
@@ -99,6 +102,8 @@ Partial Public Class ucRptGeneral
     End Sub
     Private Sub LoadQuery()
         Try
+
+            dsReport = Nothing
 
             ' Opens the shared connection for the query. The Finally closes it.
             If mSystemVariables.cn.State <> ConnectionState.Open Then mSystemVariables.cn.Open()
@@ -296,6 +301,7 @@ Partial Public Class ucRptGeneral
 
                 'Populate dataset
                 LoadQuery()
+                If dsReport Is Nothing Then Exit Try
                 ' The row count is checked only after the segment filter has handled the table.
                 Me.ucSegmentFilterCtrl.DataTableFilterData(dsReport.Tables(0))
 
@@ -570,6 +576,10 @@ Partial Public Class ucRptGeneral
                     dtpFinish.EditValue = CDate(dtb.Rows(x).Item(2))
                 Next
             Catch ex As Exception
+                Me.uidYearID = Guid.Empty
+                Dim objNewEr As New DXChildErrorDialog
+                objNewEr.Show(ex, False)
+                objNewEr.ShowDialog()
 
             Finally
                 Try
