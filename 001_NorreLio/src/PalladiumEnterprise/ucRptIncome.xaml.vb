@@ -855,8 +855,8 @@ Public Class ucRptIncome
             End If
 
             Dim dt As DataTable
-            ' If several rows come back, the last one wins. Any error is ignored and leaves the
-            ' bounds at the system-wide range set above.
+            ' If several rows come back, the last one wins. On an error the year ID is cleared, the
+            ' error is shown, and the bounds stay at the system-wide range set above.
             dt = dal.ucRptBusinessLogicHistoryYear_4(cboHistoryYear.Text)
 
             For intC As Integer = 0 To dt.Rows.Count - 1
@@ -869,7 +869,10 @@ Public Class ucRptIncome
                 dtpFinish.EditValue = CDate(dt.Rows(intC)(2))
             Next
         Catch ex As Exception
-
+            uidYearID = Guid.Empty
+            Dim frm As New DXChildErrorDialog
+            frm.Show(ex, False)
+            frm.ShowDialog()
         Finally
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then
@@ -915,7 +918,11 @@ Public Class ucRptIncome
             End If
 
         Catch ex1 As Exception
-
+            decRate = 1
+            nudExchange.Value = decRate
+            Dim frm As New DXChildErrorDialog
+            frm.Show(ex1, False)
+            frm.ShowDialog()
         Finally
             Try
                 If mSystemVariables.cn.State <> ConnectionState.Closed Then
