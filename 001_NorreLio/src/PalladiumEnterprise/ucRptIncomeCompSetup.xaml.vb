@@ -499,6 +499,9 @@ Namespace NorreLio.PalladiumEnterprise
                     End If
                 End If
             Catch ex As Exception
+                ' A failed load leaves an empty dataset, so no report is built from partial
+                ' balances.
+                myDataSet = New dsIncomeComp
                 Dim dxErrDlg As New DXChildErrorDialog()
                 dxErrDlg.Show(ex, False)
                 dxErrDlg.ShowDialog()
@@ -1032,8 +1035,8 @@ Namespace NorreLio.PalladiumEnterprise
 
                 End If
                 ' If several rows come back, the last one wins. With none, uidYearID1 is unchanged
-                ' and the bounds stay at the system limits. Errors here are swallowed without a
-                ' message.
+                ' and the bounds stay at the system limits. On an error a message is shown and
+                ' uidYearID1 is cleared.
                 Dim dtb = dal.ucRptBusinessLogicHistoryYear_4(cboHistoryYear1.Text)
                 For i = 0 To dtb.Rows.Count - 1
                     uidYearID1 = dtb.Rows(i).Item(0)
@@ -1046,6 +1049,10 @@ Namespace NorreLio.PalladiumEnterprise
                     dtpFinish1.EditValue = CDate(dtb.Rows(i).Item(2))
                 Next
             Catch ex As Exception
+                uidYearID1 = Guid.Empty
+                Dim dxErrDlg As New DXChildErrorDialog()
+                dxErrDlg.Show(ex, False)
+                dxErrDlg.ShowDialog()
 
             Finally
                 Try
@@ -1088,6 +1095,10 @@ Namespace NorreLio.PalladiumEnterprise
                     dtpFinish2.EditValue = CDate(dtb.Rows(i).Item(2))
                 Next
             Catch ex As Exception
+                uidYearID2 = Guid.Empty
+                Dim dxErrDlg As New DXChildErrorDialog()
+                dxErrDlg.Show(ex, False)
+                dxErrDlg.ShowDialog()
 
             Finally
                 Try
@@ -1138,6 +1149,9 @@ Namespace NorreLio.PalladiumEnterprise
                 End If
 
             Catch ex As Exception
+                Dim dxErrDlg As New DXChildErrorDialog()
+                dxErrDlg.Show(ex, False)
+                dxErrDlg.ShowDialog()
             Finally
                 Try
                     If (mSystemVariables.cn.State <> ConnectionState.Closed) Then
