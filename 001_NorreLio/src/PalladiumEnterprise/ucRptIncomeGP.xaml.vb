@@ -38,6 +38,7 @@ Public Class ucRptIncomeGP
     Public aReportExport As arIncomeGP
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Dim bQueryFailed As Boolean = False
 
     Private Sub FetchNamingConvention()
         Dim dt As New DataTable
@@ -115,6 +116,7 @@ Public Class ucRptIncomeGP
         Dim bHaveTrdAtt As Boolean = False
         Dim bHaveCoSales As Boolean = False
 
+        bQueryFailed = False
         Try
 
             If objDal Is Nothing Then
@@ -252,6 +254,7 @@ Public Class ucRptIncomeGP
 
 
         Catch ex As Exception
+            bQueryFailed = True
             Dim dlgS1 As New DXChildErrorDialog
             dlgS1.Show(ex)
             dlgS1.ShowDialog()
@@ -429,6 +432,7 @@ Public Class ucRptIncomeGP
             IsLoading = True
             'Screen out all accounts with "no movement" (i.e. closing balance = opening balance) from the report
             Call LoadQuery()
+            If bQueryFailed Then Exit Sub
 
             ' Must follow LoadQuery: the segment rows go into the dataset LoadQuery just created
             ' and would be lost if added before it.
@@ -684,6 +688,9 @@ Public Class ucRptIncomeGP
             End If
 
         Catch ex As Exception
+            Dim dlgS1 As New DXChildErrorDialog
+            dlgS1.Show(ex)
+            dlgS1.ShowDialog()
         Finally
             Try
                 If cn.State Then cn.Close()
