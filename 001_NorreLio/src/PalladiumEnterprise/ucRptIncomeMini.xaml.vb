@@ -47,6 +47,7 @@ Public Class ucRptIncomeMini
     Public aReportExport As arIncomeMini
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Private blnLoadQueryFailed As Boolean = False
 
     ''' <summary>
     ''' Refills both account grids for the chosen year option and the inactive setting. The
@@ -194,6 +195,7 @@ Public Class ucRptIncomeMini
     Private Sub LoadQuery()
         Dim Step1 As Integer
         Dim blnFound As Boolean
+        blnLoadQueryFailed = False
 
         Try
             If dal Is Nothing Then
@@ -344,6 +346,7 @@ Public Class ucRptIncomeMini
             End If
 
         Catch ex As Exception 'Step1
+            blnLoadQueryFailed = True
             Dim childErrorDialog As New DXChildErrorDialog
             childErrorDialog.Show(ex)
             childErrorDialog.ShowDialog()
@@ -543,8 +546,16 @@ Public Class ucRptIncomeMini
                 'change loading value to true
                 IsLoading = True
 
+                If dtpStart.EditValue > dtpFinish.EditValue Then
+                    System.Windows.Forms.MessageBox.Show("Start date can't be after ending date.", System.Windows.Forms.Application.ProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+
                 'Prepare the data myDataset tables for the reports to load
                 LoadQuery()
+                If blnLoadQueryFailed Then
+                    Exit Sub
+                End If
 
                 'Get sub-accounts segments data from tblSubAcctDetails table
                 LoadQuerySegmentsData()
@@ -654,10 +665,6 @@ Public Class ucRptIncomeMini
 
                 'change loading value to false
                 IsLoading = False
-
-                If dtpStart.EditValue > dtpFinish.EditValue Then
-                    System.Windows.Forms.MessageBox.Show("Start date can't be after ending date.", System.Windows.Forms.Application.ProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
-                End If
 
             Catch ex As Exception
                 Dim childErrorDialog As New DXChildErrorDialog
