@@ -44,6 +44,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
     Public WithEvents aReportExport As GrapeCity.ActiveReports.Document.PageDocument
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Private blnQueryFailed As Boolean = False
 
     ''' <summary>
     ''' Fills lstAccountClass with strCustomLabel from every row returned. Errors are shown in a
@@ -133,6 +134,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
     End Sub
 
     Private Sub LoadQuery()
+        blnQueryFailed = False
         Try
             If objDal Is Nothing Then objDal = New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
             If cn.State <> ConnectionState.Open Then cn.Open()
@@ -346,6 +348,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
             Next
 
         Catch ex As Exception
+            blnQueryFailed = True
             Dim objChildErrorDialog = New DXChildErrorDialog
             objChildErrorDialog.Show(ex)
             objChildErrorDialog.ShowDialog()
@@ -522,6 +525,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
         Try
             IsLoading = True
             LoadQuery()
+            If blnQueryFailed Then Return
             ' Segment rows must be loaded after LoadQuery, because LoadQuery replaces myDataSet.
             LoadQuerySegmentsData()
 
@@ -534,7 +538,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
                 Err.Raise(vbObjectError, "", "The report requested was blank and therefore cancelled.")
             End If
 
-            Dim strCriteria As String = ""
+            Dim strCriteria As String = LoadReportData()
 
             ' The parameter names below must match those declared in arIncomeMulti.rdlx beside the
             ' executable. The file is read again on every run.
@@ -702,7 +706,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
 
             If objDal Is Nothing Then objDal = New Global.Palladium.DAL.DAL(NorreLio.Palladium.Common.Settings.mSysVariables.PL_CurrentConnectionString)
             ' The year is looked up by the shown fiscal year text, and the last row returned sets
-            ' uidYearID and the bounds. Errors are swallowed, which leaves both date pickers at
+            ' uidYearID and the bounds. Errors are shown in a dialog, and leave both date pickers at
             ' the wide PL limits.
             Dim dt = objDal.ucRptBusinessLogicHistoryYear_4(cboHistoryYear.Text)
             For i As Integer = 0 To dt.Rows.Count - 1
@@ -715,6 +719,9 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
                 dtpEndAt.EditValue = CDate(dt.Rows(i)(2))
             Next
         Catch ex As Exception
+            Dim objChildErrorDialog = New DXChildErrorDialog
+            objChildErrorDialog.Show(ex)
+            objChildErrorDialog.ShowDialog()
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -747,6 +754,9 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
                 btnExchange.IsEnabled = True
             End If
         Catch ex As Exception
+            Dim objChildErrorDialog = New DXChildErrorDialog
+            objChildErrorDialog.Show(ex)
+            objChildErrorDialog.ShowDialog()
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -787,7 +797,7 @@ Public Class ucRptIncomeMulti : Inherits System.Windows.Window
     Public Sub LoadReportToExport()
         reportPageCount = 0
 
-        Dim strCriteria As String = ""
+        Dim strCriteria As String = LoadReportData()
         Dim reportDefinition = New FileInfo(System.Windows.Forms.Application.StartupPath & "\arIncomeMulti.rdlx")
         Dim pgReport = New PageReport(reportDefinition)
         aReportExport = New GrapeCity.ActiveReports.Document.PageDocument(pgReport)
