@@ -152,7 +152,7 @@ Public Class ucRptInvEfficiencySetup
 
     ''' <summary>
     ''' Reloads the list from the database using Select By, Show Inactive and the search text.
-    ''' Exceptions are caught without a message.
+    ''' Exceptions are caught and shown in a message box.
     ''' </summary>
     Private Sub RefreshFormItems()
 
@@ -305,6 +305,7 @@ Public Class ucRptInvEfficiencySetup
             GoodToGo()
 
         Catch ex As Exception
+            System.Windows.MessageBox.Show(ex.Message, System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation)
         Finally
             Try
                 ' The shared connection is closed after every refresh, and any error while closing
