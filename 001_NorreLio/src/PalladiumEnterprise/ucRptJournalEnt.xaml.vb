@@ -14,9 +14,9 @@ Public Class ucRptJournalEnt
     Dim dteMaxJourDateLY As Date = mSysVariables.dteLYEnded
     Dim dteMinJourDateHist As Date = DateAdd(DateInterval.Year, -1, mSysVariables.dteLYStarted)
     Dim dteMaxJourDateHist As Date = DateAdd(DateInterval.Day, -1, mSysVariables.dteLYStarted)
-    Dim lngMaxJourNumber As Long
-    Dim lngMaxJourNumberLY As Long
-    Dim lngMaxJourNumberHist As Long
+    Dim lngMaxJourNumber As Long = 1
+    Dim lngMaxJourNumberLY As Long = 1
+    Dim lngMaxJourNumberHist As Long = 1
 
     ''' <summary>
     ''' Set only when a historical year is selected, but passed to every query.
@@ -418,10 +418,15 @@ Public Class ucRptJournalEnt
             dtpFinish.MaxValue = mSystemVariables.PL_MaxDate
 
             ' Selecting the first year raises cboHistoryYear_SelectedIndexChanged, which sets
-            ' uidYearID and the date limits. The journal spin limits keep the values from the last
-            ' year option.
+            ' uidYearID and the date limits. The journal spin limits use the historical maximum.
             Me.cboHistoryYear.SelectedIndex = 0
             Me.cboHistoryYear.IsEnabled = True
+
+            nudJourStart.MaxValue = lngMaxJourNumberHist
+            nudJourStart.Value = 1
+
+            nudJourEnd.MaxValue = lngMaxJourNumberHist
+            nudJourEnd.Value = lngMaxJourNumberHist
         End If
     End Sub
 
