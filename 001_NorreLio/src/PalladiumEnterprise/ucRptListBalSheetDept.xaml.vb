@@ -27,6 +27,7 @@ Partial Public Class ucRptListBalSheetDept
     Public aReportExport As arBalSheetDept
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Private blnLoadQueryFailed As Boolean = False
     Private Sub UcRptListBalSheetDept_OnLoaded(sender As Object, e As RoutedEventArgs)
         Try
             If objDal Is Nothing Then
@@ -229,6 +230,7 @@ Partial Public Class ucRptListBalSheetDept
 
     'loading of data into reports
     Private Sub LoadQuery()
+        blnLoadQueryFailed = False
         Try
             If objDal Is Nothing Then
                 objDal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
@@ -457,6 +459,7 @@ Partial Public Class ucRptListBalSheetDept
                 End If
             End If
         Catch ex As Exception
+            blnLoadQueryFailed = True
             Dim wndwErr As New DXChildErrorDialog
             wndwErr.Show(ex, False)
             wndwErr.ShowDialog()
@@ -624,6 +627,7 @@ Partial Public Class ucRptListBalSheetDept
             ' Order matters: LoadQuery creates the new dataset, segment rows are then added into
             ' it, and only after that are the filters applied.
             LoadQuery()
+            If blnLoadQueryFailed Then Exit Sub
             LoadQuerySegmentsData()
             ucSegmentFilterCtrl.DataTableFilterData(myDataSet.Tables(0))
             ucSegmentFilterCtrl.DataSetReportFilterData(myDataSet)
