@@ -622,6 +622,7 @@ Namespace NorreLio.PalladiumEnterprise
                 Dim ErrorDialog As New DXChildErrorDialog
                 ErrorDialog.Show(ex, False)
                 ErrorDialog.ShowDialog()
+                myDataSet.tblBudget.Clear()
             Finally
                 Try
                     If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
@@ -741,7 +742,9 @@ Namespace NorreLio.PalladiumEnterprise
                         For Each item As MyItem In lvwDepartment.SelectedItems
                             strDepartmentName += String.Concat(CStr(item.Id), " - ", item.Name, ", ")
                         Next
-                        strDepartmentName = strDepartmentName.Trim.Remove(strDepartmentName.Length - 2)
+                        If Not String.IsNullOrEmpty(strDepartmentName) Then
+                            strDepartmentName = strDepartmentName.Trim.Remove(strDepartmentName.Length - 2)
+                        End If
                     End If
                     If myDataSet.Tables(0).Rows.Count = 0 Then
                         Throw New NoDataFoundException("The report requested was blank and therefore cancelled.")
