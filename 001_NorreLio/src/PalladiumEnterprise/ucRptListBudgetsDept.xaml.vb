@@ -263,7 +263,7 @@ Partial Public Class ucRptListBudgetsDept
                 For Each item As MyItem In lvwDepartment.SelectedItems
                     listDepartmentIDName &= item.Id & " - " & item.Name & ", "
                 Next
-                listDepartmentIDName = listDepartmentIDName.Trim.Remove(listDepartmentIDName.Length - 2)
+                If listDepartmentIDName <> String.Empty Then listDepartmentIDName = listDepartmentIDName.Trim.Remove(listDepartmentIDName.Length - 2)
 
             End If
 
