@@ -33,8 +33,8 @@ Partial Public Class ucRptListCenters
                     For rowIndex As Integer = 0 To dt.Rows.Count - 1
                         Dim myDataRow1 As DataRow = myDataSet.tblCenters.Rows.Add()
 
-                        ' CStr and CBool throw on a DBNull field. The Catch below then reports it,
-                        ' and the table keeps the rows copied so far.
+                        ' CStr and CBool throw on a DBNull field. The Catch below then reports it
+                        ' and replaces the dataset with an empty one.
                         myDataRow1(0) = CStr(dt.Rows(rowIndex)(0))
                         myDataRow1(1) = CStr(dt.Rows(rowIndex)(1))
                         myDataRow1(2) = CStr(dt.Rows(rowIndex)(2))
@@ -49,6 +49,7 @@ Partial Public Class ucRptListCenters
                 End If
             End If
         Catch Ex As Exception
+            myDataSet = New dsListCenters()
             Dim obj As New DXChildErrorDialog
             obj.Show(Ex, False)
             obj.ShowDialog()
