@@ -18,7 +18,7 @@ Partial Public Class ucRptOrigInvSetP
     Public cReport As crOrigInv
     Private myDataSet As dsOrigInv
     Public IsRedo As Boolean = False
-    Private blnErrorSent As Boolean = True
+    Private blnErrorSent As Boolean = False
     Private querymaxrevision As Integer
     Private dal As Global.Palladium.DAL.DAL
     Private blnUnchecked As Boolean = False
@@ -102,7 +102,7 @@ Partial Public Class ucRptOrigInvSetP
                         mNewRow.Item(6) = CType(mvRow("strVendName"), String)
                     End If
                     mNewRow.Item(7) = CType(mvRow("decTotal"), Decimal)
-                    mNewRow.Item(8) = CType(mvRow("strVendDesc"), String)
+                    If Not IsDBNull(mvRow("strVendDesc")) Then mNewRow.Item(8) = CType(mvRow("strVendDesc"), String)
                     mNewRow.Item(9) = CType(mvRow("intRevisionNumber"), Integer)
                     mNewRow.Item(10) = CType(mvRow("intModule"), Integer)
                 Next
@@ -153,9 +153,11 @@ Partial Public Class ucRptOrigInvSetP
             frmError.Show(ex, False)
             frmError.ShowDialog()
         Catch ex As Exception
+            blnErrorSent = True
             Dim frmError As New DXChildErrorDialog
             frmError.Show(ex, False)
             frmError.ShowDialog()
+            Throw
         Finally
             Try
                 ' A nonzero State means the connection is not Closed. The inner Try keeps a failed
