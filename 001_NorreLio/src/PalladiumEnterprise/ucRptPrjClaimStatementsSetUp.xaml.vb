@@ -221,7 +221,7 @@ Partial Public Class ucRptPrjClaimStatementsSetUp
         End If
     End Sub
 
-    Private Sub chkInactive_Checked(sender As Object, e As RoutedEventArgs) Handles chkInactive.Checked
+    Private Sub chkInactive_Checked(sender As Object, e As RoutedEventArgs) Handles chkInactive.Checked, chkInactive.Unchecked
         RefreshForm()
     End Sub
 
