@@ -36,7 +36,7 @@ Public Class ucRptRecurringInvoiceSetup
                 ' One row per contract header, with the amounts taken from the header totals. The
                 ' inner join leaves out contracts whose customer has no row in tblCustomers, and
                 ' both ends of the journal date range are inclusive.
-                cmdLoad.CommandText = "SELECT (SELECT TOP 1 dtpNextInvoiceDate FROM tblContractBillDT D WHERE D.strContDocID = M.strContDocID)  AS NextInvoiceDate, M.strContBillType AS ContractType, M.strContDocID AS ContractNumber, M.strCustName AS CustomerNumber, C.strCustDesc AS CustomerName, M.strReference AS Reference, ISNULL(M.decSubTotal,0) AS PriceExcl, ISNULL(M.decVAT, 0) AS TAX, ISNULL(M.decTotal, 0) AS PriceIncl FROM tblContractBill M INNER JOIN tblCustomers C ON M.strCustName = C.strCustName WHERE (M.dteJournalDate >= @SQStart) AND (M.dteJournalDate <= @SQEnd)"
+                cmdLoad.CommandText = "SELECT (SELECT MIN(D.dtpNextInvoiceDate) FROM tblContractBillDT D WHERE D.strContDocID = M.strContDocID)  AS NextInvoiceDate, M.strContBillType AS ContractType, M.strContDocID AS ContractNumber, M.strCustName AS CustomerNumber, C.strCustDesc AS CustomerName, M.strReference AS Reference, ISNULL(M.decSubTotal,0) AS PriceExcl, ISNULL(M.decVAT, 0) AS TAX, ISNULL(M.decTotal, 0) AS PriceIncl FROM tblContractBill M INNER JOIN tblCustomers C ON M.strCustName = C.strCustName WHERE (M.dteJournalDate >= @SQStart) AND (M.dteJournalDate <= @SQEnd)"
             ElseIf optDetail.IsChecked = True Then
                 aReportDT = New arRecurringInvoiceDT
                 ' One row per contract line. PriceIncl is computed here with nulls counted as
@@ -105,8 +105,9 @@ Public Class ucRptRecurringInvoiceSetup
                 End With
             End Using
         Catch ex As Exception
-            ' The error is shown and not rethrown, so the caller continues with whatever rows were
-            ' loaded, possibly none.
+            ' The error is shown and not rethrown. The dataset is emptied, so the caller finds no
+            ' rows and cancels the report.
+            myDataSet = New dsRecurringInvoice
             Dim ocErrorForm As New DXChildErrorDialog()
             ocErrorForm.Show(ex, False)
             ocErrorForm.ShowDialog()
