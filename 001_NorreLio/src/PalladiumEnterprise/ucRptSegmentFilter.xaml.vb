@@ -172,12 +172,12 @@ Namespace NorreLio.PalladiumEnterprise
                 'Crystal reports master table segments filter
                 If allSegmentCodes_SegmentCode1.Count > 0 AndAlso allSegmentCodesWithoutSegmentCode1.Count = 0 AndAlso selectedSegmentId > 0 Then
 
-                    ' There is no length check here, so every number must have parts at both
-                    ' selectedSegmentId and cboSegment1's position. The part compared against the
-                    ' checked codes is not trimmed.
+                    ' Numbers without parts at both selectedSegmentId and cboSegment1's position
+                    ' are skipped. The part compared against the checked codes is not trimmed.
                     dictSegmentCodes.AddRange(From strValue In allSegmentCodes_text
                                               Select allSegment = strValue.Split("-")
-                                              Where allSegmentCodes_SegmentCode1.Contains(allSegment(selectedAccountSegment1.SegmentName - 1))
+                                              Where allSegment.Length >= selectedSegmentId AndAlso allSegment.Length >= selectedAccountSegment1.SegmentName AndAlso
+                                                    allSegmentCodes_SegmentCode1.Contains(allSegment(selectedAccountSegment1.SegmentName - 1))
                                               Select allSegment(selectedSegmentId - 1).Trim())
 
                 End If
@@ -187,7 +187,8 @@ Namespace NorreLio.PalladiumEnterprise
                     dictSegmentCodes.AddRange(From strValue In allSegmentCodes_text
                                               Let allSegment1 = strValue.Split("-")
                                               Let allSegment2 = strValue.Split("-")
-                                              Where allSegmentCodes_SegmentCode1.Contains(allSegment1(selectedAccountSegment1.SegmentName - 1)) AndAlso
+                                              Where allSegment1.Length >= selectedSegmentId AndAlso allSegment1.Length >= selectedAccountSegment1.SegmentName AndAlso allSegment2.Length >= selectedAccountSegment2.SegmentName AndAlso
+                                                    allSegmentCodes_SegmentCode1.Contains(allSegment1(selectedAccountSegment1.SegmentName - 1)) AndAlso
                                                     allSegmentCodesWithoutSegmentCode1.Contains(allSegment2(selectedAccountSegment2.SegmentName - 1))
                                               Select allSegment1(selectedSegmentId - 1).Trim())
                 End If
@@ -370,18 +371,18 @@ Namespace NorreLio.PalladiumEnterprise
                                                          Select checkedItem.strCode.Split("-")(0).Trim()).ToList()
             Dim objGLSegmentSetup_desc As List(Of String) = (From item In Me.cboSegmentCode0.SelectedItems
                                                              Let checkedItem = CType(item, GLSegmentSetup)
-                                                             Select checkedItem.strDescription.Split("-")(0).Trim()).ToList()
+                                                             Select If(checkedItem.strDescription, "").Split("-")(0).Trim()).ToList()
 
             Dim objGLSegmentSetup_desc1 As List(Of String) = (From item In cboSegmentCode1.SelectedItems
                                                               Let checkedItem = CType(item, GLSegmentSetup)
-                                                              Select checkedItem.strDescription.Split("-")(0).Trim()).ToList()
+                                                              Select If(checkedItem.strDescription, "").Split("-")(0).Trim()).ToList()
 
             Dim objGLSegmentSetup_desc2 As List(Of String) = (From item In cboSegmentCode2.SelectedItems
                                                               Let checkedItem = CType(item, GLSegmentSetup)
-                                                              Select checkedItem.strDescription.Split("-")(0).Trim()).ToList()
+                                                              Select If(checkedItem.strDescription, "").Split("-")(0).Trim()).ToList()
             Dim objGLSegmentSetup_desc3 As List(Of String) = (From item In cboSegmentCode3.SelectedItems
                                                               Let checkedItem = CType(item, GLSegmentSetup)
-                                                              Select checkedItem.strDescription.Split("-")(0).Trim()).ToList()
+                                                              Select If(checkedItem.strDescription, "").Split("-")(0).Trim()).ToList()
 
             '--------------------------------------------------------------------------
             For Each dr1 As DataRow In myDataSetReport.Tables(0).Rows
@@ -464,7 +465,8 @@ Namespace NorreLio.PalladiumEnterprise
             ' Tables(1) keeps only rows whose SubAcctNumber is in DisAllowAccounts. When that list
             ' is empty, every row of Tables(1) is removed.
             If DisAllowAccounts.Count > 0 Then
-                dtToCopy = (From x In dtSource.Select() Where DisAllowAccounts.Contains(x("SubAcctNumber"))).CopyToDataTable()
+                Dim matchedRows = (From x In dtSource.Select() Where DisAllowAccounts.Contains(x("SubAcctNumber"))).ToArray()
+                dtToCopy = If(matchedRows.Length > 0, matchedRows.CopyToDataTable(), dtSource.Clone())
                 myDataSetReport.Tables(1).Clear()
 
                 For Each row As DataRow In dtToCopy.Rows
@@ -476,9 +478,9 @@ Namespace NorreLio.PalladiumEnterprise
                     ' combo segment with that number. With no match it is left empty.
                     If row(2) = allSegmentCodes2.SegmentName Then
                         dr(2) = allSegmentCodes2.SegmentCode
-                    ElseIf row(2) = allSegmentCodes3.SegmentName Then
+                    ElseIf allSegmentCodes3 IsNot Nothing AndAlso row(2) = allSegmentCodes3.SegmentName Then
                         dr(2) = allSegmentCodes3.SegmentCode
-                    ElseIf row(2) = allSegmentCodes4.SegmentName Then
+                    ElseIf allSegmentCodes4 IsNot Nothing AndAlso row(2) = allSegmentCodes4.SegmentName Then
                         dr(2) = allSegmentCodes4.SegmentCode
                     End If
                 Next
@@ -523,9 +525,8 @@ Namespace NorreLio.PalladiumEnterprise
                         ' Deletes rows whose part at the chosen segment's position is not checked;
                         ' rows with a blank number are always kept. Example: with cboSegment1 on
                         ' segment 2 and "20" checked, "100-20-300" is kept and "100-21-300" is
-                        ' deleted. Every non-blank number needs at least that many parts, and
-                        ' nothing here catches an index error.
-                        If Not allSegmentCodes.Contains(strSegmentCodes(allSegmentCodes1.SegmentName - 1)) Then rowView.Row.Delete()
+                        ' deleted, and so is a number with fewer parts than that position.
+                        If strSegmentCodes.Length < allSegmentCodes1.SegmentName OrElse Not allSegmentCodes.Contains(strSegmentCodes(allSegmentCodes1.SegmentName - 1)) Then rowView.Row.Delete()
                     End If
                 Next
 
@@ -539,7 +540,7 @@ Namespace NorreLio.PalladiumEnterprise
                     If Not String.IsNullOrWhiteSpace(rowView(strGLNumber)) Then
                         Dim strSegmentCodes As String() = CStr(rowView(strGLNumber)).Split("-")
 
-                        If Not allSegmentCodes_2.Contains(strSegmentCodes(allSegmentCodes2.SegmentName - 1)) Then rowView.Row.Delete()
+                        If strSegmentCodes.Length < allSegmentCodes2.SegmentName OrElse Not allSegmentCodes_2.Contains(strSegmentCodes(allSegmentCodes2.SegmentName - 1)) Then rowView.Row.Delete()
                     End If
                 Next
 
@@ -552,7 +553,7 @@ Namespace NorreLio.PalladiumEnterprise
                     If Not String.IsNullOrWhiteSpace(rowView(strGLNumber)) Then
                         Dim strSegmentCodes As String() = CStr(rowView(strGLNumber)).Split("-")
 
-                        If Not allSegmentCodes_3.Contains(strSegmentCodes(allSegmentCodes3.SegmentName - 1)) Then rowView.Row.Delete()
+                        If strSegmentCodes.Length < allSegmentCodes3.SegmentName OrElse Not allSegmentCodes_3.Contains(strSegmentCodes(allSegmentCodes3.SegmentName - 1)) Then rowView.Row.Delete()
                     End If
                 Next
                 myDataTableReport.AcceptChanges()
@@ -594,7 +595,7 @@ Namespace NorreLio.PalladiumEnterprise
                             If Not String.IsNullOrWhiteSpace(rowView(strGLNumber)) Then
                                 Dim strSegmentCodes As String() = CStr(rowView(strGLNumber)).Split("-")
 
-                                If Not allSegmentCodes.Contains(strSegmentCodes(allSegmentCodes1.SegmentName - 1)) Then rowView.Row.Delete()
+                                If strSegmentCodes.Length < allSegmentCodes1.SegmentName OrElse Not allSegmentCodes.Contains(strSegmentCodes(allSegmentCodes1.SegmentName - 1)) Then rowView.Row.Delete()
                             End If
                         Next
 
@@ -614,7 +615,7 @@ Namespace NorreLio.PalladiumEnterprise
                             If Not String.IsNullOrWhiteSpace(rowView(strGLNumber)) Then
                                 Dim strSegmentCodes As String() = CStr(rowView(strGLNumber)).Split("-")
 
-                                If Not allSegmentCodes_2.Contains(strSegmentCodes(allSegmentCodes2.SegmentName - 1)) Then rowView.Row.Delete()
+                                If strSegmentCodes.Length < allSegmentCodes2.SegmentName OrElse Not allSegmentCodes_2.Contains(strSegmentCodes(allSegmentCodes2.SegmentName - 1)) Then rowView.Row.Delete()
                             End If
                         Next
 
@@ -635,7 +636,7 @@ Namespace NorreLio.PalladiumEnterprise
                             If Not String.IsNullOrWhiteSpace(rowView(strGLNumber)) Then
                                 Dim strSegmentCodes As String() = CStr(rowView(strGLNumber)).Split("-")
 
-                                If Not allSegmentCodes_3.Contains(strSegmentCodes(allSegmentCodes3.SegmentName - 1)) Then rowView.Row.Delete()
+                                If strSegmentCodes.Length < allSegmentCodes3.SegmentName OrElse Not allSegmentCodes_3.Contains(strSegmentCodes(allSegmentCodes3.SegmentName - 1)) Then rowView.Row.Delete()
                             End If
                         Next
                         dtbl.AcceptChanges()
@@ -757,10 +758,13 @@ Namespace NorreLio.PalladiumEnterprise
                 allSegmentCodes = CType(cboSegment1.SelectedItem, AccountSegment)
 
                 ' Main Account Only requires cboSegment1 to be on segment 1. Unchecking raises
-                ' chkMainAccountOnly_Unchecked, which calls ClearAllFilter and resets cboSegment1
-                ' before this handler goes on with the segment it read above.
+                ' chkMainAccountOnly_Unchecked, which calls ClearAllFilter and resets cboSegment1;
+                ' the chosen segment is then selected again, which runs this handler for it, so this
+                ' run stops there.
                 If allSegmentCodes.SegmentName <> 1 AndAlso chkMainAccountOnly.IsChecked Then
                     chkMainAccountOnly.IsChecked = False
+                    cboSegment1.SelectedIndex = CType(cboSegment1.ItemsSource, List(Of AccountSegment)).FindIndex(Function(s) s.SegmentName = allSegmentCodes.SegmentName)
+                    Exit Sub
                 End If
 
                 ' Raised before FillSegmentCodes runs below, so a handler can replace myDataSet,
