@@ -48,6 +48,7 @@ Public Class ucRptTaxes
     ''' </summary>
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Private blnLoadFailed As Boolean = False
 
     Private Sub LoadQuery()
         Try
@@ -58,6 +59,7 @@ Public Class ucRptTaxes
             myDataSetInv = New dsTaxDetailInv
             myDataSetSum = New dsTaxSum
             myDataSetCodes = New dsTaxSumCodes
+            blnLoadFailed = False
             Dim i As Integer
             Dim strTaxCode As String
             If optDetail.IsChecked Then
@@ -203,7 +205,7 @@ Public Class ucRptTaxes
                 End If
             End If
         Catch ex As Exception
-
+            blnLoadFailed = True
             Dim frm As New DXChildErrorDialog
             frm.Show(ex, False)
             frm.ShowDialog()
@@ -242,6 +244,9 @@ Public Class ucRptTaxes
             lvwNames.SelectedItem = -1
 
         Catch ex As Exception
+            Dim frm As New DXChildErrorDialog
+            frm.Show(ex, False)
+            frm.ShowDialog()
         Finally
             ' Runs in Finally so that OK reflects the list even when loading fails.
             GoodToGo()
@@ -282,6 +287,7 @@ Public Class ucRptTaxes
                 ' blank-report throw.
                 IsLoading = True
                 LoadQuery()
+                If blnLoadFailed Then Exit Sub
                 If optDetail.IsChecked Then
                     strReportName = "TaxDetail"
                     ' An empty result aborts before any report is rendered or a viewer is shown,
@@ -425,14 +431,15 @@ Public Class ucRptTaxes
                 Dim dt As Data.DataTable = dal.ucRptTaxes_Loaded()
                 Dim i As Integer
 
-                If dt.Rows.Count > 0 Then
+                If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0).Item(0)) Then
                     For i = 0 To dt.Rows.Count - 1
                         ' Every row overwrites the values, so only the last row's pair is kept.
                         dteMin = dt.Rows(i).Item(0)
                         dteMax = dt.Rows(i).Item(1)
                     Next i
                 Else
-                    ' With no rows, both bounds fall back to the session date.
+                    ' With no rows or no tax dates (MIN/MAX of an empty table are NULL), both
+                    ' bounds fall back to the session date.
                     dteMin = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
                     dteMax = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
                 End If
@@ -442,8 +449,9 @@ Public Class ucRptTaxes
                 dtpFinish.MinValue = dteMin
                 dtpStart.MaxValue = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
                 dtpFinish.MaxValue = NorreLio.Palladium.Common.Settings.mSysVariables.dteCurrentYearEnds
-            Catch
-
+            Catch ex As Exception
+                dteMin = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
+                dteMax = NorreLio.Palladium.Common.Settings.mSysVariables.dteSessionDate
             End Try
         Catch
 
