@@ -32,6 +32,7 @@ Public Class ucRptTrialBal
     Public aReportExport As arTrialBal
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Dim IsLoadFailed As Boolean = False
 
     Private Sub FetchNamingConvention()
         ' - Get the ProfitAfterTax Label from Database
@@ -51,6 +52,7 @@ Public Class ucRptTrialBal
     ''' the caller.
     ''' </summary>
     Public Sub LoadQuery()
+        IsLoadFailed = False
         Try
             If dal Is Nothing Then : dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString) : End If
             'Load our temporary clAcctLedgend class
@@ -169,7 +171,7 @@ Public Class ucRptTrialBal
                 Next
             End If
         Catch ex As Exception
-
+            IsLoadFailed = True
             Dim frmError As New DXChildErrorDialog() : frmError.Show(ex, False) : frmError.ShowDialog()
         Finally
             ' Close the Connection
@@ -354,6 +356,7 @@ Public Class ucRptTrialBal
             Me.IsLoading = True
 
             Call LoadQuery()                'Run the query
+            If IsLoadFailed Then Exit Sub
             ' This must run after LoadQuery, which replaces myDataSet with a new dsTrialBal. Rows
             ' loaded earlier would be lost with the old instance.
             Call LoadQuerySegmentsData() 'Run the query for Segment data
@@ -555,6 +558,8 @@ Public Class ucRptTrialBal
 
             Next
         Catch ex As Exception
+            Me.uidYearID = Guid.Empty
+            Dim frmError As New DXChildErrorDialog() : frmError.Show(ex, False) : frmError.ShowDialog()
         Finally
             ' Close the Connection
             Try
@@ -591,6 +596,8 @@ Public Class ucRptTrialBal
             End If
 
         Catch ex As Exception
+            Me.nudExchange.IsEnabled = True
+            Dim frmError As New DXChildErrorDialog() : frmError.Show(ex, False) : frmError.ShowDialog()
         Finally
             ' Close the Connection
             Try
