@@ -196,8 +196,8 @@ Partial Public Class ucSalesOrderEDI
     Public Sub RefreshFTPFiles(Optional blnTestConnection As Boolean = True)
 
         If blnTestConnection Then
-            ' Testing first gives one visible failure message. Errors further down are swallowed
-            ' silently.
+            ' Testing first gives one visible failure message. Errors further down are reported
+            ' by the catch below.
             If Not TestFTP(txtFTPAddress.Text, txtFTPUser.Text, txtFTPPassword.Text) Then
                 MessageBox.Show("Connection Failed", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
@@ -227,6 +227,7 @@ Partial Public Class ucSalesOrderEDI
             SaveFiles()
 
         Catch ex As Exception
+            ErrorDialog.Show(ex, frmSalesOrderEDI, False)
 
         End Try
 
@@ -284,7 +285,8 @@ Partial Public Class ucSalesOrderEDI
 
         Catch ex As Exception
 
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
+            ErrorDialog.Show(ex, frmSalesOrderEDI, False)
 
         Finally
 
@@ -321,7 +323,7 @@ Partial Public Class ucSalesOrderEDI
 
         Catch ex As Exception
 
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
 
         Finally
 
@@ -498,10 +500,10 @@ Partial Public Class ucSalesOrderEDI
                 form.ImportSOEdcon()
                 form.Close()
 
+                SetProcessed(oFile.strFileName)
+                ' Updates the in-memory entry so RefreshFiles shows the new status without reloading.
+                oFile.intStatus = 2
             End If
-            SetProcessed(oFile.strFileName)
-            ' Updates the in-memory entry so RefreshFiles shows the new status without reloading.
-            oFile.intStatus = 2
         Next
         RefreshFiles()
 
@@ -710,6 +712,7 @@ Partial Public Class ucSalesOrderEDI
 
                         End If
                     Catch cnn As Exception
+                        ErrorDialog.Show(cnn, frmSalesOrderEDI, False)
                     Finally
 
                         Try
@@ -798,6 +801,7 @@ Partial Public Class ucSalesOrderEDI
             GetDBRecordsasDataset = dt
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         End Try
 
