@@ -9,10 +9,10 @@ Namespace NorreLio.PalladiumEnterprise
 Partial Public Class ucSalesOrderEDIs
 
     ''' <summary>
-    ''' Edit is always enabled, even when no row is focused.
+    ''' Edit is enabled only when a row is focused.
     ''' </summary>
     Private Sub Edit_CanExecute(ByVal sender As Object, ByVal e As System.Windows.Input.CanExecuteRoutedEventArgs)
-        e.CanExecute = True
+        e.CanExecute = Not IsNothing(gcSalesOrderEDIs.GetFocusedRowCellValue("Code"))
     End Sub
 
     Private Sub Edit_Executed(ByVal sender As Object, ByVal e As System.Windows.Input.ExecutedRoutedEventArgs)
@@ -20,14 +20,15 @@ Partial Public Class ucSalesOrderEDIs
     End Sub
 
     Private Sub tblSalesOrderEDIs_MouseDoubleClick(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
+        If IsNothing(gcSalesOrderEDIs.GetFocusedRowCellValue("Code")) Then Exit Sub
         Edit()
     End Sub
 
     Public Sub Edit()
         Try
             Dim sn As String = ""
-            ' With no focused row the code is empty, so every query below matches nothing and the
-            ' form opens blank.
+            ' Edit_CanExecute and the double-click handler call this only with a focused row, so
+            ' sn holds that row's code.
             sn = IIf(IsNothing(gcSalesOrderEDIs.GetFocusedRowCellValue("Code")), "", gcSalesOrderEDIs.GetFocusedRowCellValue("Code"))
 
             Using oForm As New frmSalesOrderEDI
@@ -192,9 +193,10 @@ Partial Public Class ucSalesOrderEDIs
                         Dim InListN As String = String.Join(",", ListN.ToArray())
 
 
-                        Dim cmd5 As New SqlCommand("DELETE FROM tblSalesOrderEDICustomers WHERE strEDI = @SQstrEDI", cn, tran)
+                        Dim cmd5 As New SqlCommand("DELETE FROM tblSalesOrderEDICustomers WHERE strEDI = @SQstrEDI OR strEDI = @SQstrOldEDI", cn, tran)
 
                         cmd5.Parameters.AddWithValue("@SQstrEDI", oForm.UcSalesOrderEDI1.txtCode.Text)
+                        cmd5.Parameters.AddWithValue("@SQstrOldEDI", sn)
 
                         cmd5.ExecuteNonQuery()
 
@@ -220,9 +222,10 @@ Partial Public Class ucSalesOrderEDIs
 
                         'Now deal with the Files
                         ' First Delete the Files listed
-                        Dim cmd2 As New SqlCommand("DELETE FROM tblSalesOrderEDIF WHERE strEDI = @SQstrEDI", cn, tran)
+                        Dim cmd2 As New SqlCommand("DELETE FROM tblSalesOrderEDIF WHERE strEDI = @SQstrEDI OR strEDI = @SQstrOldEDI", cn, tran)
 
                         cmd2.Parameters.AddWithValue("@SQstrEDI", oForm.UcSalesOrderEDI1.txtCode.Text)
+                        cmd2.Parameters.AddWithValue("@SQstrOldEDI", sn)
 
                         cmd2.ExecuteNonQuery()
 
@@ -271,10 +274,11 @@ Partial Public Class ucSalesOrderEDIs
                     Catch ex As Exception
 
                         ' If the save fails, all changes since BeginTransaction are rolled back.
-                        ' No message is shown, and the method falls through to RefreshForm.
+                        ' The error is shown, and the method falls through to RefreshForm.
                         If Not (IsNothing(tran)) Then
                             tran.Rollback()
                         End If
+                        ErrorDialog.Show(ex, frmSalesOrderEDI, False)
 
                     Finally
                         If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -282,6 +286,7 @@ Partial Public Class ucSalesOrderEDIs
                 End If
             End Using
         Catch ex As Exception
+            ErrorDialog.Show(ex, frmSalesOrderEDI, False)
         End Try
 
         RefreshForm()
@@ -376,7 +381,7 @@ Partial Public Class ucSalesOrderEDIs
                                 bulkCopy.ColumnMappings.Add(New System.Data.SqlClient.SqlBulkCopyColumnMapping("strUserName", "strUserName"))
                                 bulkCopy.ColumnMappings.Add(New System.Data.SqlClient.SqlBulkCopyColumnMapping("bitEnc", "bitEnc"))
                                 bulkCopy.ColumnMappings.Add(New System.Data.SqlClient.SqlBulkCopyColumnMapping("imgFile", "imgFile"))
-                                bulkCopy.ColumnMappings.Add(New System.Data.SqlClient.SqlBulkCopyColumnMapping("intFileType", "intType"))
+                                bulkCopy.ColumnMappings.Add(New System.Data.SqlClient.SqlBulkCopyColumnMapping("intFileType", "intFileType"))
                                 bulkCopy.ColumnMappings.Add(New System.Data.SqlClient.SqlBulkCopyColumnMapping("intStatus", "intStatus"))
                                 bulkCopy.BulkCopyTimeout = 900
                                 bulkCopy.WriteToServer(tbl)
@@ -464,7 +469,7 @@ OldFashion:
             _adapter.Fill(dtDataResult)
             Return dtDataResult
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, frmSalesOrderEDI, False)
         End Try
     End Function
 
