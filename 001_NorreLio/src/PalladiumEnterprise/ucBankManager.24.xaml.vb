@@ -96,11 +96,17 @@ Partial Public Class ucBankManager
             Where dbs.Reference.IndexOf("OVERDUE INTEREST (") < 0
 
         paymentPlan = New clPaymentPlan
-        ' Overdue interest rows never get a discount. One plan object is reused for every invoice.
+        ' Overdue interest rows never get a discount. Each invoice reads its own plan. One with
+        ' none keeps the plan last found, which HPGetAmountDue then uses.
         For Each item As BMAllocations In allAllocations
             If item.Reference.IndexOf("OVERDUE INTEREST (") < 0 Then
+                Dim oPlanFound As clPaymentPlan = paymentPlan
+                paymentPlan = New clPaymentPlan
                 RetreivePaymentPlan(item.DocumentNumber)
-                If paymentPlan.intInstalmentPeriod = 0 Then Continue For
+                If paymentPlan.intInstalmentPeriod = 0 Then
+                    paymentPlan = oPlanFound
+                    Continue For
+                End If
                 Dim periods As Integer = 0
                 ' This is the number of instalments still to come. At zero or below, no discount
                 ' is available.
