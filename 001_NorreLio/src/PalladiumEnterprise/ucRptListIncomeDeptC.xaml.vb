@@ -41,6 +41,7 @@ Public Class ucRptListIncomeDeptC
     ''' </summary>
     Public IsLoading As Boolean = False
     Public Result As Boolean = False
+    Private blnLoadQueryFailed As Boolean = False
 
     Private Sub UcRptListIncomeDeptC_OnLoaded(sender As Object, e As RoutedEventArgs)
         Try
@@ -172,6 +173,7 @@ Public Class ucRptListIncomeDeptC
     End Sub
 
     Private Sub LoadQuery()
+        blnLoadQueryFailed = False
         Try
             If dal Is Nothing Then
                 dal = New Global.Palladium.DAL.DAL(mSysVariables.PL_CurrentConnectionString)
@@ -186,11 +188,11 @@ Public Class ucRptListIncomeDeptC
                 dro(0) = CInt(CurrentSalesYear.Rows(numRows)(3))
                 dro(1) = CStr(CurrentSalesYear.Rows(numRows)(0)) & " " & CStr(CurrentSalesYear.Rows(numRows)(2))
                 dro(2) = CStr(CurrentSalesYear.Rows(numRows)(1))
-                ' The query's column 4 is kept only when the start picker's EditValue compares
-                ' equal to its DateTime. Otherwise the row starts at zero, and only the ranged
+                ' The query's column 4 is kept only when the start picker is on its minimum, the
+                ' year's first day. Otherwise the row starts at zero, and only the ranged
                 ' totals below add to it.
-                If dtpStart.EditValue = dtpStart.DateTime Then
-                    dro(3) = CDec(CurrentSalesYear.Rows(numRows)(4))
+                If dtpStart.DateTime = dtpStart.MinValue Then
+                    dro(3) = CDec(CurrentSalesYear.Rows(numRows)(4)) / nudExchange.Value
                 Else
                     dro(3) = 0D
                 End If
@@ -390,6 +392,7 @@ Public Class ucRptListIncomeDeptC
                 dro(6) = 5
             Next
         Catch ex As Exception
+            blnLoadQueryFailed = True
             Dim formError As New DXChildErrorDialog
             formError.Show(ex, False)
             formError.ShowDialog()
@@ -594,6 +597,7 @@ Public Class ucRptListIncomeDeptC
             ' The filter is applied before the row count is checked, so a filter that removes
             ' every row also produces the blank-report exception.
             LoadQuery()
+            If blnLoadQueryFailed Then Exit Try
             LoadQuerySegmentsData()
 
             ucSegmentFilterCtrl.DataTableFilterData(myDataSet.Tables(0))
