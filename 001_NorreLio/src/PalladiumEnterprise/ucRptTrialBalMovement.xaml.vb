@@ -591,6 +591,9 @@ Partial Public Class ucRptTrialBalMovement
                 Next
 
             Catch ex As Exception
+                Dim msg As New DXChildErrorDialog
+                msg.Show(ex, False)
+                msg.ShowDialog()
             Finally
                 Try
                     If cn.State Then cn.Close()
@@ -630,6 +633,9 @@ Partial Public Class ucRptTrialBalMovement
             End If
 
         Catch ex As Exception
+            Dim msg As New DXChildErrorDialog
+            msg.Show(ex, False)
+            msg.ShowDialog()
 
         Finally
             Try
