@@ -482,8 +482,6 @@ Public Class DXChildErrorDialog
                 cmdReport.Visibility = Windows.Visibility.Hidden
                 Exit Sub
             End If
-
-            Exit Sub
         End If
 
         If TypeOf (ErrorObject) Is CrystalDecisions.Shared.CrystalReportsException Then
@@ -652,10 +650,11 @@ Public Class DXChildErrorDialog
                 Exit Sub
 
             End If
+        End If
 
-        ElseIf TypeOf (ErrorObject) Is Exception Then
-            ' ErrorObject is typed Exception, so any object that is not a COMException and matched
-            ' nothing above lands here with the general text.
+        If TypeOf (ErrorObject) Is Exception Then
+            ' ErrorObject is typed Exception, so any exception that matched nothing above,
+            ' including any other IOException or COM error code, lands here with the general text.
             Call ErrorDialog()
             lblErrorTitle.Text = "General Error"
             lblErrorMessage.Text = ErrorObject.Message
