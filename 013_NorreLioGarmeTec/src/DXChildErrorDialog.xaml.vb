@@ -504,6 +504,12 @@ Public Class DXChildErrorDialog
                 Me.txtErrorResolve.Text = "An error has occurred while rendering your document for viewing or printing. This error is most often attributed to the external form file being unavailable to load. Please check your forms settings under the main company menu and ensure all your forms are available. If you continue to receive this error, please contact your Palladium Business Partner for assistance."
                 Me.cmdReport.Visibility = Windows.Visibility.Hidden
 
+            Else
+                Me.lblErrorTitle.Text = "General Error"
+                Me.lblErrorMessage.Text = ErrorObject.Message
+                Me.txtErrorResolve.Text = "This is a general error and has no help associated with it. Please read the error message to determine what the next appropriate step is. If you are unsure of this error, please contact your Palladium Business Partner to assist you. Please use the report button to report this error to NorreLio."
+                Me.cmdReport.Visibility = Windows.Visibility.Visible
+
             End If
 
         ElseIf TypeOf ErrorObject Is CrystalDecisions.Shared.CrystalReportsException Then
@@ -709,6 +715,12 @@ Public Class DXChildErrorDialog
                 Me.lblErrorTitle.Text = "Email Error"
                 Me.lblErrorMessage.Text = ErrorObject.Message
                 Me.txtErrorResolve.Text = "This error can occur when Outlook contains an open Dialog Box."
+                Me.cmdReport.Visibility = Windows.Visibility.Visible
+            Else
+                ErrorDialog()
+                Me.lblErrorTitle.Text = "General Error"
+                Me.lblErrorMessage.Text = ErrorObject.Message
+                Me.txtErrorResolve.Text = "This is a general error and has no help associated with it. Please read the error message to determine what the next appropriate step is. If you are unsure of this error, please contact your Palladium Business Partner to assist you. Please use the report button to report this error to NorreLio."
                 Me.cmdReport.Visibility = Windows.Visibility.Visible
             End If
 
