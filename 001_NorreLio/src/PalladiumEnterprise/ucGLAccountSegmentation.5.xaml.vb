@@ -267,13 +267,9 @@ Partial Public Class ucGLAccountSegmentation
                     newAccount.bitLinkWIP = False
                     newAccount.bitLinkManStandardCost = False
 
-                    ' Account_Save is called without the shared connection and transaction, unlike
-                    ' the Last Year and history calls below.
-                    dal.Account_Save(newAccount)
-
                     ' Reconciliation is accepted only for account types 1 and 2, and budgeting
-                    ' only for types 4 and 5. A throw here rolls back accountTrans and skips this
-                    ' account's Last Year and history rows.
+                    ' only for types 4 and 5. A throw here, before Account_Save, skips this account
+                    ' entirely.
                     If account.bitRecon Then
                         Select Case account.intAccType
                             Case 1, 2
@@ -289,6 +285,10 @@ Partial Public Class ucGLAccountSegmentation
                                 Throw New ArgumentException("Only Revenue and Expense Accounts can be set for budgeting.")
                         End Select
                     End If
+
+                    ' Account_Save is called without the shared connection and transaction, unlike
+                    ' the Last Year and history calls below.
+                    dal.Account_Save(newAccount)
 
                     '-- Last Year Accounts
                     If dal.GetAccountsLYCount(account.intGLNumber, mSystemVariables.cn, accountTrans) = 0 Then
