@@ -341,19 +341,25 @@ Partial Public Class ucBankManager
             'Delete detail from bank manager screen.
             RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, tran)
 
+            Dim cmdLinesLeft As New SqlClient.SqlCommand("Select Count(*) from tblBankManagerBatchDT where strBMDocID = @SQBMDocID", mSystemVariables.cn, tran)
+            cmdLinesLeft.Parameters.AddWithValue("@SQBMDocID", txtSourceDoc.Text)
+            Dim lngLinesLeft As Long = Convert.ToInt64(cmdLinesLeft.ExecuteScalar)
+
             ' One commit covers the GL reversal, the deletes, the balance and settled updates and
             ' the bank-manager line removal.
             tran.Commit()
 
-            'Delete the document associated in tblDocuments
-            Dim c1dalInst As New DAL(mSysVariables.PL_CurrentConnectionString)
-            Dim clDocument As New Document
-            clDocument.strDocumentNumber = txtSourceDoc.Text
-            Dim items = c1dalInst.Documents_Search(clDocument)
-            For Each item In items
-                ' Each match must have a document ID, or .Value throws.
-                c1dalInst.Documents_Delete(item.lngDocumentID.Value)
-            Next
+            If lngLinesLeft = 0 Then
+                'Delete the document associated in tblDocuments
+                Dim c1dalInst As New DAL(mSysVariables.PL_CurrentConnectionString)
+                Dim clDocument As New Document
+                clDocument.strDocumentNumber = txtSourceDoc.Text
+                Dim items = c1dalInst.Documents_Search(clDocument)
+                For Each item In items
+                    ' Each match must have a document ID, or .Value throws.
+                    c1dalInst.Documents_Delete(item.lngDocumentID.Value)
+                Next
+            End If
 
 
         Catch ex As Exception
@@ -451,16 +457,22 @@ Partial Public Class ucBankManager
             'Delete details from bank manager screen.
             RemoveBankManagerByLine(lineNo, txtSourceDoc.Text, mSystemVariables.cn, tran)
 
+            Dim cmdLinesLeft As New SqlClient.SqlCommand("Select Count(*) from tblBankManagerBatchDT where strBMDocID = @SQBMDocID", mSystemVariables.cn, tran)
+            cmdLinesLeft.Parameters.AddWithValue("@SQBMDocID", txtSourceDoc.Text)
+            Dim lngLinesLeft As Long = Convert.ToInt64(cmdLinesLeft.ExecuteScalar)
+
             tran.Commit()
 
-            'Delete the document associated in tblDocuments
-            Dim c1dalInst As New DAL(mSysVariables.PL_CurrentConnectionString)
-            Dim clDocument As New Document
-            clDocument.strDocumentNumber = txtSourceDoc.Text
-            Dim items = c1dalInst.Documents_Search(clDocument)
-            For Each item In items
-                c1dalInst.Documents_Delete(item.lngDocumentID.Value)
-            Next
+            If lngLinesLeft = 0 Then
+                'Delete the document associated in tblDocuments
+                Dim c1dalInst As New DAL(mSysVariables.PL_CurrentConnectionString)
+                Dim clDocument As New Document
+                clDocument.strDocumentNumber = txtSourceDoc.Text
+                Dim items = c1dalInst.Documents_Search(clDocument)
+                For Each item In items
+                    c1dalInst.Documents_Delete(item.lngDocumentID.Value)
+                Next
+            End If
 
 
         Catch ex As Exception
