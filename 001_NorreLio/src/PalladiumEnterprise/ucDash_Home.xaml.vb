@@ -326,12 +326,12 @@ Partial Public Class ucDash_Home
 
 
     ''' <summary>
-    ''' Reading e.Result rethrows the exception when DoWork failed, so a failed load surfaces here
-    ''' on the UI thread.
+    ''' A failed DoWork is treated like a Nothing result; e.Result is not read then, as reading it
+    ''' would rethrow the exception on the UI thread.
     ''' </summary>
     Private Sub bgTopVendors_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim result As New DataTable
-        If Not (e.Result Is Nothing) Then
+        If e.Error Is Nothing AndAlso Not (e.Result Is Nothing) Then
             result = CType(e.Result, System.Data.DataTable)
         Else
             result = Nothing
@@ -361,7 +361,7 @@ Partial Public Class ucDash_Home
     ''' </summary>
     Private Sub bgReceivables_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim result As New ArrayList
-        If Not (e.Result Is Nothing) Then
+        If e.Error Is Nothing AndAlso Not (e.Result Is Nothing) Then
             result = CType(e.Result, ArrayList)
             ' Item 0 is the receivables table and item 1 is the customer category list. Both are
             ' taken from the same result, so the data and its filter list stay consistent.
@@ -391,7 +391,7 @@ Partial Public Class ucDash_Home
     ''' </summary>
     Private Sub bgPayables_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim result As New ArrayList
-        If Not (e.Result Is Nothing) Then
+        If e.Error Is Nothing AndAlso Not (e.Result Is Nothing) Then
             result = CType(e.Result, ArrayList)
             ' Item 0 is the payables table and item 1 is the vendor category list.
             Dim dt As System.Data.DataTable = CType(result.Item(0), System.Data.DataTable)
@@ -415,7 +415,7 @@ Partial Public Class ucDash_Home
 
     Private Sub bgTopCustomers_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim result As New DataTable
-        If Not (e.Result Is Nothing) Then
+        If e.Error Is Nothing AndAlso Not (e.Result Is Nothing) Then
             result = CType(e.Result, System.Data.DataTable)
         Else
             result = Nothing
@@ -441,7 +441,7 @@ Partial Public Class ucDash_Home
 
     Private Sub bgTopInventorys_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim result As New DataTable
-        If Not (e.Result Is Nothing) Then
+        If e.Error Is Nothing AndAlso Not (e.Result Is Nothing) Then
             result = CType(e.Result, System.Data.DataTable)
         Else
             result = Nothing
@@ -466,7 +466,7 @@ Partial Public Class ucDash_Home
 
     Private Sub bgBankBalances_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim result As New DataTable
-        If Not (e.Result Is Nothing) Then
+        If e.Error Is Nothing AndAlso Not (e.Result Is Nothing) Then
             result = CType(e.Result, System.Data.DataTable)
         Else
             result = Nothing
