@@ -147,6 +147,8 @@ Partial Public Class ucBankManager
                     ' is disabled.
                     cmdBankExchange.Visibility = Windows.Visibility.Visible
                     cmdBankExchange.IsEnabled = False
+                    nudBankExchange.MinValue = 1
+                    nudBankExchange.MaxValue = 1
 
                     blnUpdatingExchangeRate = True
                     nudBankExchange.Value = 1
@@ -298,6 +300,8 @@ Partial Public Class ucBankManager
                 ' The bank rate field stays visible here as well, with its button disabled.
                 cmdBankExchange.Visibility = Windows.Visibility.Visible
                 cmdBankExchange.IsEnabled = False
+                nudBankExchange.MinValue = 1
+                nudBankExchange.MaxValue = 1
 
                 blnUpdatingExchangeRate = True
                 nudBankExchange.Value = 1
