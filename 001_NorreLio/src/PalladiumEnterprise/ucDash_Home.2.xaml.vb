@@ -65,8 +65,8 @@ Partial Public Class ucDash_Home
 
     ''' <summary>
     ''' Only the group box is created here. The scroll viewer, stack panels, second filter grid,
-    ''' combo boxes and date editors must already exist. The method adds combo items and children
-    ''' each time it runs, so it is meant to run once per set of controls.
+    ''' combo boxes and date editors must already exist. Combo items and children are added only
+    ''' while spSalesHistoryChild has no parent, so a refresh reuses them.
     ''' </summary>
     Private Sub LoadSalesHistoryUIBeforeLoadData()
         ' RegisterName throws if the name is already registered in the name scope. Creating and
@@ -105,6 +105,7 @@ Partial Public Class ucDash_Home
         ' visible.
         spSalesHistoryChild.Visibility = Windows.Visibility.Collapsed
 
+        If IsNothing(spSalesHistoryChild.Parent) Then
         'create filter grid
         Dim gridFilter As Grid = New Grid
         Dim gridFilterRow1 As RowDefinition = New RowDefinition
@@ -267,6 +268,7 @@ Partial Public Class ucDash_Home
         spSalesHistoryChild.Children.Add(btnSaveSettings)
 
         spSalesHistory.Children.Add(spSalesHistoryChild)
+        End If
 
     End Sub
 
@@ -313,6 +315,7 @@ Partial Public Class ucDash_Home
         spPayablesChild.VerticalAlignment = VerticalAlignment.Top
         spPayablesChild.Visibility = Windows.Visibility.Collapsed
 
+        If IsNothing(spPayablesChild.Parent) Then
         'create filter grid
         Dim gridFilter As Grid = New Grid
         Dim gridFilterRow1 As RowDefinition = New RowDefinition
@@ -423,6 +426,7 @@ Partial Public Class ucDash_Home
         spPayablesChild.Children.Add(btnPayablesSaveSettings)
 
         Me.spPayables.Children.Add(spPayablesChild)
+        End If
 
     End Sub
 
