@@ -58,6 +58,7 @@ Partial Public Class ucDash_Home
         ' The filter grid starts collapsed, so its rows take no space until it is made visible.
         Me.gridTopInventoryFilter.Visibility = Windows.Visibility.Collapsed
 
+        If IsNothing(Me.gridTopInventoryFilter.Parent) Then
         ' Four rows of 35 hold View Top, Option, Display and the Save Settings button. The columns
         ' are 65 for labels, 120 for inputs, and the rest for the As At date.
         Dim gridRowDefInventoryFilter As New RowDefinition
@@ -182,6 +183,7 @@ Partial Public Class ucDash_Home
         Me.gridTopInventoryFilter.Children.Add(btnSaveSettingsInventory)
 
         spTopInventory.Children.Add(gridTopInventoryFilter)
+        End If
     End Sub
 
     ''' <summary>
@@ -237,6 +239,7 @@ Partial Public Class ucDash_Home
         ' The filter grid starts collapsed, so its rows take no space until it is made visible.
         Me.gridBankBalancesFilter.Visibility = Windows.Visibility.Collapsed
 
+        If IsNothing(Me.gridBankBalancesFilter.Parent) Then
         'first row of components
         Dim gridRowDefGridFilter As New RowDefinition
         ' The first row is 30 rather than 35, and the label below uses a -2 top margin to line up
@@ -332,6 +335,7 @@ Partial Public Class ucDash_Home
         Me.gridBankBalancesFilter.Children.Add(btnExport)
 
         spBankBalances.Children.Add(gridBankBalancesFilter)
+        End If
 
     End Sub
 
@@ -388,6 +392,7 @@ Partial Public Class ucDash_Home
         ' is made visible.
         Me.spUserPerformanceChild.Visibility = Windows.Visibility.Collapsed
 
+        If IsNothing(Me.spUserPerformanceChild.Parent) Then
         ' This single-row grid holds the Filter label and the multi-select combo box, with columns
         ' of 50 and 110.
         Dim gridDisplayFilter As New Grid
@@ -534,6 +539,7 @@ Partial Public Class ucDash_Home
         spUserPerformanceChild.Children.Add(stckPnlUserPerformance)
 
         spUserPerformance.Children.Add(spUserPerformanceChild)
+        End If
     End Sub
 
     ''' <summary>
