@@ -189,8 +189,8 @@ Public Class frmRptCashBookSetup
                 End If
                 ' Typed % and _ act as LIKE wildcards, and an empty box gives '%%', which matches
                 ' every account. intGLNumber is compared as text, so searching 12 also finds 4120.
-                ' The text filters in every mode, not only Search.
-                cmdAcct.Parameters.AddWithValue("@SQSearchBy", CStr("%" & txtSearch.Text & "%"))
+                ' The text filters only in Search mode.
+                cmdAcct.Parameters.AddWithValue("@SQSearchBy", CStr("%" & If(optSearch.Checked, txtSearch.Text, "") & "%"))
             ElseIf optPreviousYear.Checked = True Then
                 If oSecurity.GLAccountAccess("", "") Then
                     If chkInactive.Checked = False Then
@@ -221,7 +221,7 @@ Public Class frmRptCashBookSetup
                     cmdAcct.Parameters.AddWithValue("@SQstrUserName", CStr(PL_oCurrentUser.UserName))
                 End If
                 ' Same search pattern as for the current year.
-                cmdAcct.Parameters.AddWithValue("@SQSearchBy", CStr("%" & txtSearch.Text & "%"))
+                cmdAcct.Parameters.AddWithValue("@SQSearchBy", CStr("%" & If(optSearch.Checked, txtSearch.Text, "") & "%"))
             ElseIf optHistoryYear.Checked = True Then
                 If oSecurity.GLAccountAccess("", "") Then
                     If chkInactive.Checked = False Then
@@ -252,7 +252,7 @@ Public Class frmRptCashBookSetup
                     cmdAcct.Parameters.AddWithValue("@SQstrUserName", CStr(PL_oCurrentUser.UserName))
                 End If
                 ' Same search pattern; the year comes from uidYearID.
-                cmdAcct.Parameters.AddWithValue("@SQSearchBy", CStr("%" & txtSearch.Text & "%"))
+                cmdAcct.Parameters.AddWithValue("@SQSearchBy", CStr("%" & If(optSearch.Checked, txtSearch.Text, "") & "%"))
                 cmdAcct.Parameters.AddWithValue("@SQuidYearID", CType(uidYearID, Guid))
             End If
 
@@ -294,7 +294,7 @@ Public Class frmRptCashBookSetup
 
         ' In All mode the list is disabled, so every listed item is selected here. That way the
         ' selection describes the chosen accounts in every mode. All means all accounts currently
-        ' listed, after the inactive and search filters.
+        ' listed, after the inactive filter.
         If optAll.Checked = True Then
             lvwAccounts.Enabled = True
             For Each lvCash As ListViewItem In lvwAccounts.Items
@@ -461,7 +461,7 @@ Public Class frmRptCashBookSetup
     End Sub
     
     Private Sub optSearch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSearch.CheckedChanged
-        ' The text is kept when another mode is chosen and still filters the list there.
+        ' The text is kept when another mode is chosen but filters the list only in Search mode.
         txtSearch.Enabled = optSearch.Checked
         If optSearch.Checked Then
             RefreshForm()
