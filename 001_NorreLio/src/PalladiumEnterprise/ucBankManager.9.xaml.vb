@@ -163,29 +163,24 @@ Partial Public Class ucBankManager
                         Dim t As SqlClient.SqlTransaction
 
 
-                        If cn.State <> ConnectionState.Open Then cn.Open()
-
-                        ' The import number is one past the highest stored number: if the last was
-                        ' 41, this import is 42. An empty table gives 1.
-                        Dim cmd As New SqlCommand("SELECT ISNULL(MAX(lngBMINumber), 0) + 1 FROM tblLastIDs", cn)
-                        Using drBM As SqlDataReader = cmd.ExecuteReader                   ' read current last entry
-                            drBM.Read()
-                            lngBMINumber = drBM(0)
-                            drBM.Close()
-                        End Using
-                        ' Every row added after this point is stamped with this import number
-                        ' through the column default.
-                        dtImportedStatement.Columns("lngBMINumber").DefaultValue = lngBMINumber
-
-                        If cn.State <> ConnectionState.Closed Then cn.Close()
-
                         t = Nothing
                         If cn.State <> ConnectionState.Open Then cn.Open()
-                        ' The new number is written back in its own transaction before the file is
-                        ' read. If the update fails, it is rolled back and the import still goes
-                        ' on.
+                        ' The new number is read and written back in one transaction before the
+                        ' file is read. If the update fails, it is rolled back and the import stops.
                         t = cn.BeginTransaction()
                         Try
+                            ' The import number is one past the highest stored number: if the last was
+                            ' 41, this import is 42. An empty table gives 1.
+                            Dim cmd As New SqlCommand("SELECT ISNULL(MAX(lngBMINumber), 0) + 1 FROM tblLastIDs WITH (UPDLOCK, HOLDLOCK)", cn, t)
+                            Using drBM As SqlDataReader = cmd.ExecuteReader                   ' read current last entry
+                                drBM.Read()
+                                lngBMINumber = drBM(0)
+                                drBM.Close()
+                            End Using
+                            ' Every row added after this point is stamped with this import number
+                            ' through the column default.
+                            dtImportedStatement.Columns("lngBMINumber").DefaultValue = lngBMINumber
+
                             Dim cmd4 As New SqlCommand("UPDATE tblLastIDs SET lngBMINumber = @SQNum", cn, t)            'update the last used number in the lastIDs table
                             cmd4.Parameters.AddWithValue("@SQNum", lngBMINumber)
                             cmd4.ExecuteNonQuery()
@@ -193,6 +188,9 @@ Partial Public Class ucBankManager
                         Catch ex As Exception
                             ErrorDialog.Show(ex, frmBankManager, False)
                             t.Rollback()
+                            mySplForm.Close()
+                            mySplForm = Nothing
+                            Exit Sub
                         End Try
 
                         ' importStatement sets blnInvalidFile when the file is rejected. The flag
