@@ -48,10 +48,11 @@ Public Class ucDepreciationMethodYear
       depreciationYearPercentages = dataLayer.DepreciationMethodYears_Search(dmyYear)
 
       ' With no stored rows, intYears rows share 100 evenly, and the default of 1 gives one row of
-      ' 100. With 3 years the earlier rows are 33.3333333333333 and the last row takes the
-      ' remainder, so the rows total exactly 100.
+      ' 100. Shares are rounded to the 4 decimals the rows are stored with: with 3 years the
+      ' earlier rows are 33.3333 and the last row takes the remainder 33.3334, so the rows total
+      ' exactly 100.
       If depreciationYearPercentages.Count = 0 Then
-        Dim decPercentage As Decimal = 100 / intYears
+        Dim decPercentage As Decimal = Math.Round(100 / intYears, 4)
         For x As Integer = 1 To intYears
           Dim namYear As New DepreciationMethodYear
           namYear.strCode = Me.strDepreciationMethodCode
