@@ -545,12 +545,13 @@ Partial Public Class ucBankManager
 
             Catch errInner As System.Exception
                 ' Exchange-rate-out messages are shown as they are. Any other error is rebuilt
-                ' with the line ID. This needs a (String, Exception) constructor, and if the type
-                ' has none, the outer catch reports the failure.
+                ' with the line ID, as a plain Exception when its type has no public (String,
+                ' Exception) constructor.
                 If errInner.Message.StartsWith("Currency exchange rate out", StringComparison.Ordinal) Then
                     MessageBox.Show(errInner.Message, "Invalid User Operation", MessageBoxButton.OK, MessageBoxImage.Exclamation)
                 Else
-                    Dim err As System.Exception = DirectCast(Activator.CreateInstance(errInner.GetType, "Error On Line ID: " & bmRow.ID & vbCrLf & errInner.Message, errInner), System.Exception)
+                    Dim tWrap As System.Type = If(errInner.GetType.GetConstructor(New System.Type() {GetType(String), GetType(Exception)}) Is Nothing, GetType(Exception), errInner.GetType)
+                    Dim err As System.Exception = DirectCast(Activator.CreateInstance(tWrap, "Error On Line ID: " & bmRow.ID & vbCrLf & errInner.Message, errInner), System.Exception)
                     mSystemVariables.ErrorDialog.Show(err, frmBankManager, False)
                 End If
 
