@@ -389,6 +389,7 @@ Partial Public Class ucBankManager
                 Return True
 
             Catch ex As Exception
+                Dim tWrap As System.Type = If(ex.GetType.GetConstructor(New System.Type() {GetType(String), GetType(Exception)}) Is Nothing, GetType(Exception), ex.GetType)
                 ' The length check guards the Substring. Exchange rate range messages are shown as
                 ' a plain warning without the line prefix.
                 If Not ex Is Nothing And Not String.IsNullOrEmpty(ex.Message) And ex.Message.Length >= 27 Then
@@ -396,13 +397,13 @@ Partial Public Class ucBankManager
                         Windows.MessageBox.Show(ex.Message, "Invalid User Operation", Windows.MessageBoxButton.OK, Windows.MessageBoxImage.Warning)
                     Else
                         ' The exception is rebuilt as the same type with the line ID prefixed and
-                        ' the original kept as inner. If that type lacks a (String, Exception)
-                        ' constructor, the outer Catch reports the failure instead.
-                        Dim e As Exception = Activator.CreateInstance(ex.GetType, "Error On Line ID: " & bmRow.ID & vbNewLine & ex.Message, ex)
+                        ' the original kept as inner. A type without a public (String, Exception)
+                        ' constructor is rebuilt as a plain Exception instead.
+                        Dim e As Exception = Activator.CreateInstance(tWrap, "Error On Line ID: " & bmRow.ID & vbNewLine & ex.Message, ex)
                         ErrorDialog.Show(e, frmBankManager, False)
                     End If
                 Else
-                    Dim e As Exception = Activator.CreateInstance(ex.GetType, "Error On Line ID: " & bmRow.ID & vbNewLine & ex.Message, ex)
+                    Dim e As Exception = Activator.CreateInstance(tWrap, "Error On Line ID: " & bmRow.ID & vbNewLine & ex.Message, ex)
                     ErrorDialog.Show(e, frmBankManager, False)
                 End If
 
