@@ -438,7 +438,7 @@ Partial Public Class ucRptCenterAllocSetup
     Private Sub lvwAccounts_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
         ucSegmentFilterCtrl.ClearAllFilter()
         ' Double-click drills down through Open, after clearing the filters.
-        cmdOpen.RaiseEvent(New RoutedEventArgs(System.Windows.Controls.Primitives.ButtonBase.ClickEvent))
+        If cmdOpen.IsEnabled Then cmdOpen.RaiseEvent(New RoutedEventArgs(System.Windows.Controls.Primitives.ButtonBase.ClickEvent))
     End Sub
 
     Private Sub lvwAccounts_SelectedItemChanged(ByVal sender As Object, ByVal e As SelectedItemChangedEventArgs)
