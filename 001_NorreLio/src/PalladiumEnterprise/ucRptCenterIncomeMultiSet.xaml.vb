@@ -370,7 +370,7 @@ Partial Public Class ucRptCenterIncomeMultiSet
 
     Private Sub lvwAccounts_MouseDoubleClick(sender As Object, e As Input.MouseButtonEventArgs)
         ' A double-click drills down exactly as Open does.
-        Me.cmdOpen.RaiseEvent(New RoutedEventArgs(System.Windows.Controls.Primitives.ButtonBase.ClickEvent))
+        If Me.cmdOpen.IsEnabled Then Me.cmdOpen.RaiseEvent(New RoutedEventArgs(System.Windows.Controls.Primitives.ButtonBase.ClickEvent))
     End Sub
 
     Private Sub lvwAccounts_SelectedItemChanged(sender As Object, e As DevExpress.Xpf.Grid.SelectedItemChangedEventArgs)
