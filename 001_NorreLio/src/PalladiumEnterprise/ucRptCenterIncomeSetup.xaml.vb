@@ -501,7 +501,7 @@ Public Class ucRptCenterIncomeSetup
 
     Private Sub lvwAccounts_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
         ' Double-clicking a row acts as Open.
-        cmdOpen.RaiseEvent(New System.Windows.RoutedEventArgs(System.Windows.Controls.Button.ClickEvent))
+        If cmdOpen.IsEnabled Then cmdOpen.RaiseEvent(New System.Windows.RoutedEventArgs(System.Windows.Controls.Button.ClickEvent))
     End Sub
 
     Private Sub lvwAccounts_SelectedItemChanged(sender As Object, e As DevExpress.Xpf.Grid.SelectedItemChangedEventArgs)
