@@ -692,9 +692,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     processItem.LoadSOZenvafen(filePath);
                     processItem.IsImportPrice = true;
                     processItem.ImportSOZenvafen();
+                    SetProcessed(fl.FileName);
+                    fl.Status = 2;
                 }
-                SetProcessed(fl.FileName);
-                fl.Status = 2;
             }
         }
 
