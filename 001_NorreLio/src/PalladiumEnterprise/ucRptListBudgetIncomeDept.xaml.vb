@@ -207,11 +207,13 @@ Namespace NorreLio.PalladiumEnterprise
                 intStartPeriod = mSysFunctions.FiscalPeriodLY(dtpStartBudget.DateTime)
                 intFinishPeriod = mSysFunctions.FiscalPeriodLY(dtpFinishBudget.DateTime)
             End If
-            ' Only the finish period is checked. Returning here keeps aReport and myDataSet from
-            ' the previous run, since both are replaced only below.
+            ' Only the finish period is checked. Returning here leaves a fresh, empty aReport and
+            ' myDataSet, so callers find no rows from the previous run.
             If intFinishPeriod > 12 Then
                 System.Windows.MessageBox.Show("Budget Reports only allow 12 periods.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK,
                                 MessageBoxImage.Exclamation)
+                aReport = New arBudgetIncomeDept
+                myDataSet = New dsBudgetIncome
                 Exit Sub
             End If
 
