@@ -279,7 +279,7 @@ Namespace NorreLio.PalladiumEnterprise
                             blnRecordingBM = False
                             ' The rethrow reaches the outer Catch, which shows the error and ends
                             ' the run.
-                            Throw New Exception("Error on Line ID: " & feb.ID & vbNewLine & ex.Message, ex.InnerException)
+                            Throw New Exception("Error on Line ID: " & feb.ID & vbNewLine & ex.Message, ex)
                         End Try
 
                         ' Exit Function here still runs the Finally below, which closes the
