@@ -482,7 +482,7 @@ Partial Public Class ucBankManager
                         decDocumentNumberCounter += 1
                         If decDocumentNumberCounter = 1 Then
                             strDocumentNumber = Alloc.DocumentNumber
-                            If strDocumentNumber.IndexOf("-") >= 0 Then
+                            If Not String.IsNullOrEmpty(strDocumentNumber) AndAlso strDocumentNumber.IndexOf("-") >= 0 Then
                                 currency = strDocumentNumber.Substring(0, strDocumentNumber.IndexOf("-"))
                             End If
                         End If
@@ -499,7 +499,7 @@ Partial Public Class ucBankManager
                     ' With exactly one allocation, that allocation is used even if it has no
                     ' amount, and the prefix is read again from it.
                     If lstAllocationPerReceipt.Count = 1 Then  'EACH RECEIPT CAN HAVE MULTIPLE ALLOCATIONS BUT MUST HAVE ONLY 1 DOC NUMBER
-                        If lstAllocationPerReceipt(0).DocumentNumber.IndexOf("-") >= 0 Then
+                        If Not String.IsNullOrEmpty(lstAllocationPerReceipt(0).DocumentNumber) AndAlso lstAllocationPerReceipt(0).DocumentNumber.IndexOf("-") >= 0 Then
                             currency = lstAllocationPerReceipt(0).DocumentNumber.Substring(0, lstAllocationPerReceipt(0).DocumentNumber.IndexOf("-"))
                         End If
                         If clDepartment.lstAllowedDocNumnersForReceipts.Contains(currency) Then
