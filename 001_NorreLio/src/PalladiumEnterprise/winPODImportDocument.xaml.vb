@@ -696,10 +696,10 @@ Partial Public Class winPODImportDocument
     ''' readable image.
     ''' </summary>
     Public Function byteArrayToImage(ByVal byteArrayIn As Byte()) As Image
-        Using ms As New System.IO.MemoryStream(byteArrayIn)
-            Dim returnImage As Image = Image.FromStream(ms)
-            Return returnImage
-        End Using
+        ' The stream stays open for the image's lifetime; GDI+ reads it again when the image is saved.
+        Dim ms As New System.IO.MemoryStream(byteArrayIn)
+        Dim returnImage As Image = Image.FromStream(ms)
+        Return returnImage
     End Function
 
     ''' <summary>
