@@ -375,10 +375,10 @@ System.Drawing.Imaging.Encoder.Quality, myEncParameterr)
     End Function
 
     Public Function byteArrayToImage(ByVal byteArrayIn As Byte()) As System.Drawing.Image
-        Using objMemStream As New MemoryStream(byteArrayIn)
-            Dim returnImage As System.Drawing.Image = System.Drawing.Image.FromStream(objMemStream)
-            Return returnImage
-        End Using
+        ' The stream stays open for the image's lifetime; GDI+ reads it again when the image is saved.
+        Dim objMemStream As New MemoryStream(byteArrayIn)
+        Dim returnImage As System.Drawing.Image = System.Drawing.Image.FromStream(objMemStream)
+        Return returnImage
     End Function
 End Class
 End Namespace
