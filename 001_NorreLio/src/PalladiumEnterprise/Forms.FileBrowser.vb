@@ -447,10 +447,10 @@ Public Class frmFileBrowser
     End Function
 
     Public Function byteArrayToImage(ByVal byteArrayIn As Byte()) As Image
-        Using ms As New MemoryStream(byteArrayIn)
-            Dim returnImage As Image = Image.FromStream(ms)
-            Return returnImage
-        End Using
+        ' The stream stays open for the image's lifetime; GDI+ reads it again when the image is saved.
+        Dim ms As New MemoryStream(byteArrayIn)
+        Dim returnImage As Image = Image.FromStream(ms)
+        Return returnImage
     End Function
 
     ''' <summary>
