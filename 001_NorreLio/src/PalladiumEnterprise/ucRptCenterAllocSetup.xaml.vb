@@ -81,7 +81,9 @@ Partial Public Class ucRptCenterAllocSetup
             ' selection.
             GoodToGo()
         Catch ex As Exception
-            Exit Sub
+            Dim objAWChildErrorDialog As New DXChildErrorDialog
+            objAWChildErrorDialog.Show(ex, False)
+            objAWChildErrorDialog.ShowDialog()
         End Try
     End Sub
 
@@ -166,6 +168,7 @@ Partial Public Class ucRptCenterAllocSetup
             End If
 
         Catch ex As Exception
+            myDataSet = If(optSummary.IsChecked = True, CObj(New dsCenterAllocSum), New dsCenterAlloc)
             Dim objAWChildErrorDialog As New DXChildErrorDialog
             objAWChildErrorDialog.Show(ex, False)
             objAWChildErrorDialog.ShowDialog()
@@ -384,6 +387,7 @@ Partial Public Class ucRptCenterAllocSetup
                 ' Switching year returns the drill-down to the top level, since levels from the
                 ' other year may not apply.
                 txtLoc.Clear()
+                cmdOpen.IsEnabled = True
                 RefreshForm()
             Case Else
                 ' Unchecking also raises this handler. Only the newly checked option reloads.
@@ -412,6 +416,7 @@ Partial Public Class ucRptCenterAllocSetup
         dtpFinish.EditValue = dteMaxJourDateLY
 
         txtLoc.Clear()
+        cmdOpen.IsEnabled = True
         RefreshForm()
     End Sub
 
