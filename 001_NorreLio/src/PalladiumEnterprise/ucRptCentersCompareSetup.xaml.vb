@@ -305,6 +305,7 @@ Partial Public Class ucRptCentersCompareSetup
             dtpFinish.EditValue = dteMaxJourDate
             ' Centers are reloaded from the top level whenever the year changes.
             txtLoc.Clear()
+            cmdOpen.IsEnabled = True
             RefreshForm()
         End If
     End Sub
@@ -334,6 +335,7 @@ Partial Public Class ucRptCentersCompareSetup
             dtpStart.EditValue = mSysVariables.dteLYStarted
             dtpFinish.EditValue = dteMaxJourDateLY
             txtLoc.Clear()
+            cmdOpen.IsEnabled = True
             RefreshForm()
         End If
     End Sub
