@@ -159,7 +159,7 @@ Public Class frmRptIncomeDeptC
                         ' The opening balance counts only when the start date is the picker's
                         ' MinDate, meaning the report runs from the very beginning. Any later
                         ' start date begins from 0, so only journals inside the range are counted.
-                        NewRow.Item(3) = CDec(aDataReader.Item(4)) 'Opening Balance
+                        NewRow.Item(3) = CDec(aDataReader.Item(4)) / OptionsForm.nudExchange.Value 'Opening Balance
                     Else
                         NewRow.Item(3) = 0D
                     End If
