@@ -48,7 +48,7 @@ Partial Public Class ucDash_AR
     ''' </summary>
     Private Sub bgSalesMix_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim dt As New DataTable
-        If (e.Result IsNot Nothing) Then
+        If (e.Error Is Nothing AndAlso e.Result IsNot Nothing) Then
             dt = CType(e.Result, DataTable)
         Else
             dt = Nothing
@@ -79,7 +79,7 @@ Partial Public Class ucDash_AR
     ''' </summary>
     Private Sub bgCustomerSales_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim dt As New DataTable
-        If (e.Result IsNot Nothing) Then
+        If (e.Error Is Nothing AndAlso e.Result IsNot Nothing) Then
             dt = CType(e.Result, DataTable)
         Else
             dt = Nothing
@@ -111,7 +111,7 @@ Partial Public Class ucDash_AR
     ''' </summary>
     Private Sub bgSalesComparison_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim dt As New DataTable
-        If (e.Result IsNot Nothing) Then
+        If (e.Error Is Nothing AndAlso e.Result IsNot Nothing) Then
             dt = CType(e.Result, DataTable)
         Else
             dt = Nothing
