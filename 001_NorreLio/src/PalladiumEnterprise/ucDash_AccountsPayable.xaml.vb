@@ -260,8 +260,8 @@ Partial Public Class ucDash_AccountsPayable
     Private Sub bgPurchase_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim dtPurchase As New DataTable
         ' This runs on the UI thread that started the worker, so the widget can be updated
-        ' directly. If DoWork threw, reading e.Result raises that error here.
-        If e.Result IsNot Nothing Then : dtPurchase = CType(e.Result, DataTable)
+        ' directly. If DoWork threw, e.Result is not read and the table is Nothing.
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then : dtPurchase = CType(e.Result, DataTable)
         Else : dtPurchase = Nothing : End If
 
         ' A Nothing result replaces the previous table with Nothing, so
@@ -281,7 +281,7 @@ Partial Public Class ucDash_AccountsPayable
 
     Private Sub bgOpenOrder_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim dtOpenOrder As New DataTable
-        If e.Result IsNot Nothing Then : dtOpenOrder = CType(e.Result, DataTable)
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then : dtOpenOrder = CType(e.Result, DataTable)
         Else : dtOpenOrder = Nothing : End If
 
         ' As with purchases, a Nothing result clears the table before the UI reload.
@@ -300,7 +300,7 @@ Partial Public Class ucDash_AccountsPayable
 
     Private Sub bgOpenQuotes_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim dtOpenQuotes As New DataTable
-        If e.Result IsNot Nothing Then : dtOpenQuotes = CType(e.Result, DataTable)
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then : dtOpenQuotes = CType(e.Result, DataTable)
         Else : dtOpenQuotes = Nothing : End If
 
         ' As with purchases, a Nothing result clears the table before the UI reload.
@@ -326,7 +326,7 @@ Partial Public Class ucDash_AccountsPayable
 
         ' When the result is Nothing, dtPurchasesMix and lstPurchaseMixItemCategory keep their
         ' values from the previous load. Unlike the other widgets, nothing is cleared.
-        If e.Result IsNot Nothing Then
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
             dataFromBgWorker = CType(e.Result, ArrayList)
 
             ' This item order must match the ArrayList built in GetPurchasesMixDataForChart.
@@ -357,7 +357,7 @@ Partial Public Class ucDash_AccountsPayable
         ' This local dtPurchases hides the class field of the same name, so the Purchases widget's
         ' table is left untouched here.
         Dim dtPurchases As New DataTable
-        If Not e.Result Is Nothing Then
+        If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
             dtPurchases = CType(e.Result, DataTable)
         Else
             dtPurchases = Nothing
