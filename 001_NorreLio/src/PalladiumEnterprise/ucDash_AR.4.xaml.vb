@@ -381,11 +381,8 @@ Partial Public Class ucDash_AR
         ' Street Store)", and with no description it is "C100 ()". The query is deferred and runs
         ' each time the combo box enumerates ItemsSource.
         cboCustomers.ItemsSource = From row In dtSource Select strCustName = row.Field(Of String)("strCustName"), strCustDesc = row.Field(Of String)("strCustDesc"), strCustNameCustDesc = row.Field(Of String)("strCustName") + " (" + row.Field(Of String)("strCustDesc") + ")"
-        ' Only the "<< All >>" category selects the first customer. For any other category
-        ' SelectedIndex is not reset here.
-        If StrComp(Convert.ToString(cboCustomerCategory.SelectedValue), "<< All >>", CompareMethod.Text) = 0 Then
-            cboCustomers.SelectedIndex = 0
-        End If
+        ' Every category change selects the first customer, the "<< All >>" row.
+        cboCustomers.SelectedIndex = 0
 
     End Sub
 
