@@ -489,8 +489,8 @@ Partial Public Class ucDash_Inventory
     End Sub
 
     Public Sub LoadLayout()
-        ' Any failure while loading, including an unreadable stored layout, ends the method
-        ' without a message and leaves the dashboard as it was.
+        ' Any failure while loading, including an unreadable stored layout, clears whatever was
+        ' added and draws the default dashboard.
         Try
             Dim gSettings As New Settings.clGlobalSet(Settings.clGlobalSet.PalladiumApplication.palEnterprise)
             Dim memStreamLayout As MemoryStream = gSettings.LoadDashboardLayout("Inventory")
@@ -538,7 +538,9 @@ Partial Public Class ucDash_Inventory
             xmlReaderLayout.Close()
 
         Catch e As Exception
-            Return
+            flcDashboard.Children.Clear()
+            lstWidgetsTagsCollection.Clear()
+            DrawNewDashboard()
         End Try
     End Sub
 #End Region
