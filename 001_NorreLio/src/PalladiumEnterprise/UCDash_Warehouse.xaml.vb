@@ -850,7 +850,9 @@ Partial Public Class ucDash_Warehouse
 
             xmlReader.Close()
         Catch ex As Exception
-
+            flcDashboard.Children.Clear()
+            lstWidgetsTagsCollection.Clear()
+            DrawNewDashboard()
         End Try
     End Sub
 
