@@ -149,7 +149,7 @@ Partial Public Class ucDash_Warehouse
     End Sub
     Private Sub bgOpenPickTicket_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim _dtOpenPickTickets As New DataTable
-        If Not e.Result Is Nothing Then
+        If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
             ' This handler runs on the UI thread, so the controls below can be updated directly.
             _dtOpenPickTickets = CType(e.Result, DataTable)
         Else
@@ -177,7 +177,7 @@ Partial Public Class ucDash_Warehouse
     End Sub
     Private Sub bgClosePickTicket_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim _dtClosedPickTickets As New DataTable
-        If Not e.Result Is Nothing Then
+        If e.Error Is Nothing AndAlso Not e.Result Is Nothing Then
             _dtClosedPickTickets = CType(e.Result, DataTable)
         Else
             _dtClosedPickTickets = Nothing
