@@ -210,6 +210,9 @@ Namespace NorreLio.PalladiumEnterprise
                                 ' So depreciation per day = 0.794520/366 = 0.0021706  *  59 = 0.12911
                                 ' 0.0021706 because a year has 365 days and  depreciation has been accessed until 01/03/YYYY which is 59 days in a year
                                 decDepreciationValue = decIniPercentageAmount + (initialDepreciationValue / intDays) * monthsPart
+                                If decDepreciationValue > objAsset.decDepreciableValue Then
+                                    decDepreciationValue = objAsset.decDepreciableValue
+                                End If
                             End If
 
                         Else ' This is the case where there is no initial percentage
@@ -462,6 +465,9 @@ Namespace NorreLio.PalladiumEnterprise
                                 ' So depreciation per day = 0.794520/365 = 0.0022  *  59 = 0.129727
                                 ' 0.0022 because a year has 365 days and  depreciation has been accessed until 01/03/YYYY which is 59 days in a year
                                 decDepreciationValue = decIniPercentageAmount + (initialDepreciationValue / intDays) * monthsPart
+                                If decDepreciationValue > objAsset.decDepreciableValue Then
+                                    decDepreciationValue = objAsset.decDepreciableValue
+                                End If
 
                             End If
                         Else ' This is the case where there is no initial percentage
