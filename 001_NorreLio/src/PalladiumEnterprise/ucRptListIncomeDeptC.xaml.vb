@@ -602,8 +602,7 @@ Public Class ucRptListIncomeDeptC
 
             ucSegmentFilterCtrl.DataTableFilterData(myDataSet.Tables(0))
             ucSegmentFilterCtrl.DataSetReportFilterData(myDataSet)
-            ' This stays empty, so ShowSubAcctDetails always receives "" below.
-            Dim strSubDetails = String.Empty
+            Dim strSubDetails = LoadReportData()
 
             If myDataSet.Tables(0).Rows.Count = 0 Then
                 Throw New NorreLio.Palladium.Common.Settings.NoDataFoundException("The report requested was blank and therefore cancelled.")
@@ -751,7 +750,7 @@ Public Class ucRptListIncomeDeptC
     Public Sub LoadReportToExport()
         reportPageCount = 0
         Dim detailsreturned As String
-        detailsreturned = ""
+        detailsreturned = LoadReportData()
 
         Dim RptToExport As PageReport
         Dim fiReportToExport As System.IO.FileInfo
