@@ -195,6 +195,24 @@ Namespace Reports
         End Sub
 
         <Fact>
+        Public Sub CashBookOnAllAccountsLeavesAnEarlierSearchAside()
+            CreatePostedSampleCompany("INSERT INTO tblAccounts (intGLNumber, strDesc, intAccType, intGroupCode, intAccClass, strCurrency, bitBank) VALUES ('1010', 'Petty Cash', 1, 1, 2, 'ZAR', 1)")
+            Dim strListed As String = Nothing
+            Using frm = OpenReport(Of frmRptCashBook, frmRptCashBookSetup)("Cash Book",
+                Sub(setup)
+                    setup.dtpStart.Value = #1/1/2026#
+                    setup.dtpFinish.Value = #6/30/2026#
+                    setup.optSearch.Checked = True
+                    setup.txtSearch.Text = "Petty"
+                    setup.optAll.Checked = True
+                    strListed = String.Join("|", setup.lvwAccounts.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                End Sub)
+                Assert.Equal("1000|1010", strListed)
+                Assert.Equal(LedgerBalance("1000"), Sum(ReportSetupRun.Field(Of arCashBook)(frm, "aReport").DsCashBook1.tblCashBook, "Amount"))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub TaxSummaryAgreesWithTheTaxAccount()
             ' The sale's tax record, as the sales invoice keeps it beside its journal.
             CreatePostedSampleCompany(
