@@ -29,6 +29,7 @@ Namespace Start
                 Dim lstPickers As New List(Of String)
                 Dim pickerSeen As Func(Of Form, Boolean) = Function(dlg)
                                                                If Not (TypeOf dlg Is frmVendorPickerNew OrElse TypeOf dlg Is frmCustomerPickerNew) Then Return False
+                                                               If dlg.DialogResult = DialogResult.Cancel Then Return True ' answered, still closing
                                                                lstPickers.Add(dlg.GetType().Name)
                                                                dlg.DialogResult = DialogResult.Cancel ' the browser then closes
                                                                Return True
