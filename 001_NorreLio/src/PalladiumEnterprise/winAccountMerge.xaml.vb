@@ -75,7 +75,7 @@ Namespace NorreLio.PalladiumEnterprise
 
             Catch ex As Exception
 
-                trn.Rollback()
+                If trn IsNot Nothing Then trn.Rollback()
                 ErrorDialog.StartPosition = FormStartPosition.CenterScreen
                 ErrorDialog.Show(ex, New Form)
 
