@@ -254,7 +254,7 @@ Public Class winContractBillTypes
             ' including the cancelled confirmation and the blocked delete.
             Exit Sub
         Catch ex As Exception
-
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             RefreshForm()
         End Try
