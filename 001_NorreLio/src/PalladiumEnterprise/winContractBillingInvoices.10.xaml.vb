@@ -108,7 +108,7 @@ Partial Public Class winContractBillingInvoices
         ' The default tender type is applied only while cboPayment is enabled.
         If cboPayment.IsEnabled Then cboPayment.SelectedItem = strCustomerDefaultTenderType
 
-        If cboDelLocations.Items.Count > 0 Then
+        If cboDelLocations.Items.Count > 1 Then
             ' Index 0 is the "<< Default >>" entry added by RetrieveCustomerLocations, so index 1
             ' is the customer's first location in name order. The list is only empty when loading
             ' the locations failed.
