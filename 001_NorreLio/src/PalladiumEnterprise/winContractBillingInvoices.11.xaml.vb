@@ -36,7 +36,6 @@ Partial Public Class winContractBillingInvoices
             cmdSQL.CommandText &= " AND bitIsHP = 1"
             System.Windows.Controls.ToolTipService.SetToolTip(cboTerms, "Only Instalment Sale terms are listed. Once HP always HP.")
 
-            System.Windows.Controls.ToolTipService.SetToolTip(cboTerms, "")
 
         End If
 
