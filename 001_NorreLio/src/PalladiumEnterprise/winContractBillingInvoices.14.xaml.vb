@@ -122,7 +122,7 @@ Partial Public Class winContractBillingInvoices
     Private Sub mnuFileNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFileNew.Click, btnNew.Click
         ' A new document has nothing to adjust yet, so Adjust stays off until a saved invoice is
         ' opened.
-        ClearForm(, True)
+        If Not (ClearForm(, True)) Then Exit Sub
         btnAdjust.IsEnabled = False
         mnuEditAdjust.IsEnabled = False
 
@@ -151,9 +151,9 @@ Partial Public Class winContractBillingInvoices
 	
     Private Sub mnuFileOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click, btnOpen.Click
         blnFixDocNumber = False
-        ' The grid source is replaced before ClearForm, so an aborted open leaves the grid empty.
-        dgDocItems.ItemsSource = New System.Collections.ObjectModel.ObservableCollection(Of TestObject)
+        ' The grid source is replaced after ClearForm, so an aborted open keeps the grid lines.
         If Not (ClearForm(, True)) Then Exit Sub
+        dgDocItems.ItemsSource = New System.Collections.ObjectModel.ObservableCollection(Of TestObject)
 
         Dim loForm As frmSalesDocPicker = New frmSalesDocPicker(frmSalesDocPicker.TypeToFind.ContractBillInvoice, dtePickerStartDate, dtePickerEndDate, False, False, False, "", False, "")
         Dim dlgResult As System.Windows.Forms.DialogResult
@@ -338,6 +338,8 @@ Partial Public Class winContractBillingInvoices
                 Dim pdf As New PdfExport
 
                 pdf.Export(aViewer.Document, filePath)
+                pdf.Dispose()
+                aViewer.Dispose()
                 ' A "CN" document number marks a credit note and picks the credit-note subject and
                 ' body. Anything else is sent as a contract tax invoice.
                 If (txtDocNumber.Text.StartsWith("CN")) Then
@@ -406,7 +408,7 @@ Partial Public Class winContractBillingInvoices
         Try
 
             strPartNumber = dgDocItems.GetCellValue(tableView1.FocusedRowHandle, Me.dgDocItems.Columns("strNumbers"))
-            ' An empty or non-numeric inventory type throws here. The empty Catch then swallows
+            ' An empty or non-numeric inventory type throws here. The Catch then reports
             ' it, so the picker never opens.
             intInvType = CInt(CStr(dgDocItems.GetCellValue(tableView1.FocusedRowHandle, Me.dgDocItems.Columns("strInvType"))))
 
@@ -416,7 +418,7 @@ Partial Public Class winContractBillingInvoices
                 Exit Sub
             End If
             ' On OK the picker is expected to have a selected row. Without one, SelectedItems(0)
-            ' throws and the empty Catch swallows it.
+            ' throws and the Catch reports it.
             dgDocItems.SetCellValue(tableView1.FocusedRowHandle, Me.dgDocItems.Columns("strLocations"), loForm.lvwInventory.SelectedItems(0).Text)
             ' This also becomes the default location that FetchInvLocation passes to its query.
             strDefaultInvLocation = loForm.lvwInventory.SelectedItems(0).Text
@@ -428,7 +430,7 @@ Partial Public Class winContractBillingInvoices
             FetchLocationChange(tableView1.FocusedRowHandle)
 
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, parentForm, False)
         End Try
 
 

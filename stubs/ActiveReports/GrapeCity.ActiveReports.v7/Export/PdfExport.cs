@@ -13,7 +13,7 @@ using PdfSharp.Pdf;
 
 namespace GrapeCity.ActiveReports.Export.Pdf.Section
 {
-    public class PdfExport
+    public class PdfExport : System.ComponentModel.Component
     {
         public void Export(SectionDocument document, string filePath)
         {
