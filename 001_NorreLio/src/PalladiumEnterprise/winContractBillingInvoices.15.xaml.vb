@@ -184,7 +184,7 @@ Partial Public Class winContractBillingInvoices
 	Private Sub GetWarehouseDetails()
 
 		lblWHInfo.Content = String.Empty
-		If dgDocItems.GetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strLocations")).ToString Is Nothing Or dgDocItems.GetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strLocations")).ToString.Length = 0 Then
+		If dgDocItems.GetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strLocations")) Is Nothing OrElse dgDocItems.GetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strLocations")).ToString.Length = 0 Then
 		Else
 			Dim strpart As String = dgDocItems.GetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strNumbers")).ToString
 			Dim strlocation As String = dgDocItems.GetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strLocations")).ToString
@@ -355,6 +355,13 @@ Partial Public Class winContractBillingInvoices
 					Sqreader.Close()
 				End Using
 			Catch ex As Exception
+				' A line without an item has no price, quantity or amount yet, so its failed
+				' lookup is not reported.
+				If Not String.IsNullOrWhiteSpace(CStr(dgDocItems.GetFocusedRowCellValue("strNumbers"))) Then
+					Dim frmX As New Form
+					mSystemVariables.ErrorDialog.StartPosition = FormStartPosition.CenterScreen
+					mSystemVariables.ErrorDialog.Show(ex, frmX, False)
+				End If
 			Finally
 				If mSystemVariables.cn.State <> ConnectionState.Closed Then mSystemVariables.cn.Close()
 			End Try
@@ -369,9 +376,13 @@ Partial Public Class winContractBillingInvoices
 						dgDocItems.SetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strTaxs"), taxline.ReturnTotalTax())
 					End If
 				Catch ex As Exception
-					' The exception goes on to the caller, and btnTaxCode_Click discards it, so
-					' CalcSubtotal is then skipped.
-					Throw ex
+					' The error is shown and CalcSubtotal still runs below. A line without an item
+					' has no tax object, so that case is not reported.
+					If Not String.IsNullOrWhiteSpace(CStr(dgDocItems.GetFocusedRowCellValue("strNumbers"))) Then
+						Dim frmX As New Form
+						mSystemVariables.ErrorDialog.StartPosition = FormStartPosition.CenterScreen
+						mSystemVariables.ErrorDialog.Show(ex, frmX, False)
+					End If
 				Finally
 				End Try
 			End If
