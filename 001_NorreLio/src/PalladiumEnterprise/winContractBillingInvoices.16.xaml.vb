@@ -64,7 +64,7 @@ Partial Public Class winContractBillingInvoices
 
         ' Digits and one decimal point are allowed. A "." is rejected when the box already
         ' contains one, so "12.5" is accepted but a second "." is not.
-        If rxNumeric.IsMatch(e.Text) AndAlso (e.Text <> "." OrElse Not DirectCast(sender, GrapeCity.ActiveReports.SectionReportModel.TextBox).Text.Contains(e.Text)) Then
+        If rxNumeric.IsMatch(e.Text) AndAlso (e.Text <> "." OrElse Not DirectCast(sender, TextEdit).Text.Contains(e.Text)) Then
             e.Handled = False
         Else
             e.Handled = True
@@ -80,7 +80,7 @@ Partial Public Class winContractBillingInvoices
         ''recalcute totals 
         Dim qty As String = dgDocItems.GetCellValue(dgDocItems.View.FocusedRowHandle, "strQty").ToString
         dgDocItems.SetCellValue(dgDocItems.View.FocusedRowHandle, "strQty", qty)
-        Dim ID As String = CStr(DirectCast(dgDocItems.GetFocusedRow(), DataRow).Item(0))
+        Dim ID As String = If(TypeOf dgDocItems.GetFocusedRow() Is DataRow, CStr(DirectCast(dgDocItems.GetFocusedRow(), DataRow).Item(0)), String.Empty)
     End Sub
     Private Function ZeroCostBOItems()
         ZeroCostBOItems = False
