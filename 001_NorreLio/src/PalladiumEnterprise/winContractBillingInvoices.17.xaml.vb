@@ -65,6 +65,7 @@ Partial Public Class winContractBillingInvoices
                 cmdCheckPallet.Parameters.AddWithValue(sb(intPart), lstPartNumbers(intPart))
             Next
             Dim dicPallets As New Dictionary(Of String, Boolean)
+            If sb.Count > 0 Then
             Using drCheckPallet As SqlDataReader = cmdCheckPallet.ExecuteReader
                 Do While drCheckPallet.Read
                     ' A part number returned more than once keeps its first flag. A row whose
@@ -79,8 +80,9 @@ Partial Public Class winContractBillingInvoices
                     End If
                 Loop
             End Using
+            End If
             'Now actually loop through the grid and identify if the object is a pallet/carton or not.
-            For intGrid = 0 To arItems.Count - 1
+            For intGrid = 0 To lstPartNumbers.Count - 1
                 'Looping in the grid to get all numbers
                 'Try to get the pallet attribute from the dictionary, if it not found query the db
                 Try
@@ -388,6 +390,7 @@ Partial Public Class winContractBillingInvoices
 
                                     End If
                                 Next
+                                dgDocItems.SetCellValue(ind, "bitVisible", False) 'to say that this is a line not to be shown on screen
                             End If
                         End If
 
@@ -395,6 +398,7 @@ Partial Public Class winContractBillingInvoices
                 Catch ex As Exception
                     ' On any error the connection and reader are closed. Delivery lines already
                     ' added to the grid stay there.
+                    System.Windows.MessageBox.Show(ex.Message, System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
                     Try
 
                         If cn.State <> ConnectionState.Closed Then
