@@ -16,8 +16,8 @@ Partial Public Class winContractBillingInvoices
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             ' Picks the next invoice by text order, not numeric order, because strContDocID is
-            ' compared as a string. When nothing is higher, MIN gives NULL and CStr on that
-            ' throws, which lands in the Catch below.
+            ' compared as a string. When nothing is higher, MIN gives NULL, which ends the step
+            ' with the end-of-list message.
             Dim cmd1 As New SqlCommand("SELECT MIN(strContDocID) FROM tblContractBill INNER JOIN tblCustomers ON tblContractBill.strCustName = tblCustomers.strCustName WHERE strContDocID > @SQDocNumber", cn)
             If MainForm.blnBPToolsMode = False Then
                 ' Category rule: a category with no rows in tblCustomerCatSec is visible to
@@ -27,7 +27,12 @@ Partial Public Class winContractBillingInvoices
                 cmd1.Parameters.AddWithValue("@SQUserName", PL_oCurrentUser.UserName)
             End If
             cmd1.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
-            Dim strNextDoc As String = CStr(cmd1.ExecuteScalar)
+            Dim objNextDoc As Object = cmd1.ExecuteScalar
+            If objNextDoc Is Nothing OrElse IsDBNull(objNextDoc) Then
+                MessageBox.Show("No further documents found.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Information)
+                Exit Sub
+            End If
+            Dim strNextDoc As String = CStr(objNextDoc)
             ' The query has already run, and its parameter was bound from txtDocNumber, before
             ' ClearForm empties the form. If ClearForm returns False, the step is abandoned
             ' without loading.
@@ -54,10 +59,10 @@ Partial Public Class winContractBillingInvoices
             ' Focuses the first grid row before the single-row warehouse check runs.
             tableView1.FocusedRowHandle = 0
             SetWarehouseDetailsWhenOnlyOneRow()
-        Catch
-            ' Every failure in this handler shows this same message, whether it is the end of the
-            ' list, a connection error or a failed load.
-            MessageBox.Show("No further documents found.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Information)
+        Catch ex As Exception
+            ' Any other failure in this handler, such as a connection error or a failed load, is
+            ' shown with its own details.
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             ' ConnectionState.Closed is 0, so any other state counts as True and closes the
             ' connection.
@@ -79,7 +84,6 @@ Partial Public Class winContractBillingInvoices
             If blnPosted = False Then
                 If MessageBox.Show("This action will record the transaction. Do you wish to continue?", System.Windows.Forms.Application.ProductName, MessageBoxButton.YesNo, MessageBoxImage.Question) = MessageBoxResult.Yes Then
                     mnuFileRecord_Click(sender, e)
-                    blnPosted = True
                     If blnPosted = False Then Exit Sub
                 Else
                     Exit Sub
@@ -149,9 +153,13 @@ Partial Public Class winContractBillingInvoices
                 ' The report must run before it is printed or exported. The viewer shares
                 ' rep.Document, so it exports the same pages.
                 rep.Run()
-                GrapeCity.ActiveReports.PrintExtension.Print(rep.Document, True, True)
+                If Not GrapeCity.ActiveReports.PrintExtension.Print(rep.Document, True, True) Then
+                    aViewer.Dispose()
+                    Exit Sub
+                End If
                 Dim pdfExport As New GrapeCity.ActiveReports.Export.Pdf.Section.PdfExport()
                 pdfExport.Export(aViewer.Document, filepath)
+                aViewer.Dispose()
                 Try : GC.WaitForPendingFinalizers()
                     GC.Collect()
                 Catch
@@ -283,9 +291,11 @@ Partial Public Class winContractBillingInvoices
                     Catch
                     End Try
                 End If
-                ' Drops the report and viewer and forces a collection once the viewer has closed.
+                ' Drops the report, viewer and form and forces a collection once the viewer has closed.
                 If rep IsNot Nothing Then rep = Nothing
                 frm.Viewer1.Dispose()
+                frm.Dispose()
+                aViewer.Dispose()
                 GC.WaitForPendingFinalizers()
                 GC.Collect()
             Catch ex As Exception
