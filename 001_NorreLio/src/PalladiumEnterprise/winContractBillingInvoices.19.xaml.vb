@@ -213,6 +213,8 @@ Partial Public Class winContractBillingInvoices
                     mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
                     dgDocItems.Focus()
                     Exit Sub
+                Finally
+                    frmAuthCodes.Dispose()
                 End Try
 
             End If
