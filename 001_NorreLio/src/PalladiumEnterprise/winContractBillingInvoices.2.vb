@@ -172,7 +172,9 @@ Partial Public Class winContractBillingInvoices
                             Else
                                 While readerAmt.Read
                                     oItemTaxExempt.Add(CStr(readerAmt.Item(0)))
-                                    InteropHelper.TaxName.Add(CStr(dgDocItems.GetCellValue(iRow, CStr(1))), CStr(readerAmt.Item(0)))
+                                    If InteropHelper.TaxName.ContainsKey(CStr(dgDocItems.GetCellValue(iRow, CStr(1)))) = False Then
+                                        InteropHelper.TaxName.Add(CStr(dgDocItems.GetCellValue(iRow, CStr(1))), CStr(readerAmt.Item(0)))
+                                    End If
                                 End While
                             End If
                             readerAmt.Close()
@@ -427,7 +429,7 @@ Partial Public Class winContractBillingInvoices
                 nudDiscount.IsEnabled = False
             End If
 
-            If mydate.Count > 1 Then
+            If mydate IsNot Nothing AndAlso mydate.Count > 1 Then
                 Dim dec As Decimal = CDec(dgDocItems.GetCellValue(1, CStr(4)))
             End If
 
@@ -454,7 +456,7 @@ Partial Public Class winContractBillingInvoices
 
             cmdTaxCode.Parameters.AddWithValue("@SQstrContDocID", txtDocNumber.Text)
 
-            ' Reader errors are swallowed here. The connection is still closed in the outer
+            ' Reader errors are shown here. The connection is still closed in the outer
             ' Finally.
             Try
                 Using readerTaxCode As SqlClient.SqlDataReader = cmdTaxCode.ExecuteReader
@@ -463,20 +465,22 @@ Partial Public Class winContractBillingInvoices
                             ' Rows are appended, and existing rows in dtDeliveryCosts are kept.
                             ' Every fetched line gets True in column 0, and all other values are
                             ' stored as strings.
-                            Dim DeliveryCostRow As DataRow = dtDeliveryCosts.Rows.Add()
+                            Dim DeliveryCostRow As DataRow = dtDeliveryCosts.NewRow()
                             DeliveryCostRow(0) = True
                             DeliveryCostRow(1) = CStr(readerTaxCode(0))
                             DeliveryCostRow(2) = CStr(readerTaxCode(1))
                             DeliveryCostRow(3) = CStr(readerTaxCode(2))
                             DeliveryCostRow(4) = CStr(readerTaxCode(3))
                             DeliveryCostRow(5) = CStr(readerTaxCode(4))
+                            dtDeliveryCosts.Rows.Add(DeliveryCostRow)
 
                         Loop
                     End If
                     readerTaxCode.Close()
                 End Using
 
-            Catch
+            Catch ex As Exception
+                ErrorDialog.Show(ex, parentForm, False)
             End Try
 
         Catch ex As Exception
