@@ -75,10 +75,16 @@ Partial Public Class winContractBillingInvoices
 
             Me.SetWarehouseDetailsWhenOnlyOneRow()
 
-        Catch
-            ' Every failure in the Try lands here with the same message, including errors from
-            ' ClearForm or LoadInv, not only the empty-result case.
-            System.Windows.MessageBox.Show("No further documents found for this " & mSystemVariables.PL_NameCustomer & ".", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+        Catch ierror As Exception
+            ' A failure before a document number is found shows the "No further documents"
+            ' message. Later errors from ClearForm or LoadInv go to the error dialog and the form
+            ' is reset.
+            If strDocNumber Is Nothing Then
+                System.Windows.MessageBox.Show("No further documents found for this " & mSystemVariables.PL_NameCustomer & ".", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+            Else
+                mSystemVariables.ErrorDialog.Show(ierror, parentForm, False)
+                Me.ClearForm(True, True)
+            End If
         Finally
             Try
                 ' ConnectionState converts to Boolean as zero for Closed and non-zero otherwise,
@@ -145,8 +151,13 @@ Partial Public Class winContractBillingInvoices
             Me.SetWarehouseDetailsWhenOnlyOneRow()
 
 
-        Catch
-            System.Windows.MessageBox.Show("No further documents found for this " & mSystemVariables.PL_NameCustomer & ".", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+        Catch ierror As Exception
+            If strDocNumber Is Nothing Then
+                System.Windows.MessageBox.Show("No further documents found for this " & mSystemVariables.PL_NameCustomer & ".", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Information)
+            Else
+                mSystemVariables.ErrorDialog.Show(ierror, parentForm, False)
+                Me.ClearForm(True, True)
+            End If
         Finally
             Try
                 If cn.State Then cn.Close()
@@ -276,9 +287,9 @@ Partial Public Class winContractBillingInvoices
         dtpIncreaseStartDate.IsEnabled = True
     End Sub
     Private Sub chkIncrease_Unchecked(sender As Object, e As System.Windows.RoutedEventArgs) Handles chkIncrease.Unchecked
-        If chkIncrease.IsEnabled = True Then Exit Sub
+        If chkIncrease.IsEnabled = False Then Exit Sub
 
-        chkIncrease.IsHitTestVisible = False
+        ' The box stays clickable, so the user can check it again.
         txtContractPrice.IsEnabled = False
         dtpIncreaseStartDate.IsEnabled = False
 
