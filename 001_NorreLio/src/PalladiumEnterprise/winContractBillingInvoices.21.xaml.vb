@@ -252,9 +252,12 @@ Partial Public Class winContractBillingInvoices
             Dim ci = TryCast(tableView1.GridMenu.MenuInfo, GridCellMenuInfo)
             If ci IsNot Nothing AndAlso ci.Row IsNot Nothing Then
                 Dim items = CType(dgDocItems.ItemsSource, ObservableCollection(Of TestObject))
-                ' A blank TestObject is inserted at the index given by the focused row handle,
-                ' which pushes that row down by one.
-                items.Insert(tableView1.FocusedRowHandle, New TestObject())
+                ' A blank TestObject is inserted at the list index of the row under the context
+                ' menu, which pushes that row down by one. Rows without a list index, such as the
+                ' new-item row, get the blank row at the end of the list.
+                Dim listIndex As Integer = dgDocItems.GetListIndexByRowHandle(ci.Row.RowHandle.Value)
+                If listIndex < 0 OrElse listIndex > items.Count Then listIndex = items.Count
+                items.Insert(listIndex, New TestObject())
                 dgDocItems.ItemsSource = items
             End If
         End If
