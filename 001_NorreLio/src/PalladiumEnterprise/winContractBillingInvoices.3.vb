@@ -162,6 +162,8 @@ Partial Public Class winContractBillingInvoices
                         dgDocItems.SetCellValue(tableView1.FocusedRowHandle, dgDocItems.Columns("strTaxCodes"), "")
                     End If
                 Catch ex As Exception
+                    mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
+                    Exit Sub
                 End Try
 
                 If Not oTaxCodes.TaxNotSetup Then
@@ -283,7 +285,7 @@ Partial Public Class winContractBillingInvoices
                     ' password is entered or it is cancelled.
                     Select Case frm.ShowDialog
                         Case Windows.Forms.DialogResult.OK
-                            If frm.lvwUsers.SelectedItems(0).Text <> "" AndAlso _
+                            If frm.lvwUsers.SelectedItems.Count > 0 AndAlso frm.lvwUsers.SelectedItems(0).Text <> "" AndAlso _
                                 oUsers.Item(frm.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(frm.txtPassword.Text) Then
                                 Dim oAuthLine As New clAuthTrack
                                 With oAuthLine
@@ -333,7 +335,7 @@ Partial Public Class winContractBillingInvoices
         ' A SelectedIndex of -1, as while the list is cleared, is ignored.
         If cboPayment.SelectedIndex >= 0 Then
             ' The split payment button is enabled only for the "Split Payment" method.
-            btnSplitPayment.IsEnabled = cboPayment.Text = "Split Payment"
+            Dispatcher.BeginInvoke(New Action(Sub() btnSplitPayment.IsEnabled = (cboPayment.Text = "Split Payment")))
             GetPaymentMethodDetails()
         End If
     End Sub
