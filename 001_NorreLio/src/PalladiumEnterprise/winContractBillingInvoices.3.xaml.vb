@@ -40,8 +40,8 @@ Partial Public Class winContractBillingInvoices
 
             'Load Company Options
             Try
-                ' Any failure here, including a NULL column, is swallowed. Columns assigned before
-                ' the failure keep their new values, and later ones keep their previous values.
+                ' Any failure here, including a NULL column, is passed on to the outer handler,
+                ' which reports it and ends the load.
                 cmd = New SqlCommand("SELECT strAutoINV, strAutoSO, strAutoQU, intReqRec, butAutoSMSQu, strAutoSMSQu, bitAutoSMSSO, strAutoSMSSO, bitAutoSMSInv, strAutoSMSInv, bitInvRec, intRefChk, intRefReq, bitPCSales, bitInvSessOnly, intProcessDocs, bitCreditRequestActive, intCNReasonReq, intSalesPersonReq, intRDepartmentReq, bitARSplitPmtOnCOD, bitBlockOrigInvReprint, bitARAutoPrintInv, bitARClearDocs, bitARAllowProcessTotal, bitProjSales, intBlockOnOverdueINV, bitPCAllocPerc, bitARIncludeOpenOrdersInCreditLimit, bitARSalesPersonLevel, intGPCalcInvLevel, intGPCalcLPP, intOverCreditLimit, intBlockOnOverdueORD, bitBlockOnOverdueORDConvert, bitOverCreditLimitConvert, decCreditBlockSILimit, decCreditBlockSOLimit, bitWHAutoAssignPT, bitAutoInvokeDA, blnARRequestVAT, decARMinValueForVAT, bitActivateProcessingDocument FROM tblCoOpts", mSystemVariables.cn)
                 Using rdo As SqlDataReader = cmd.ExecuteReader
                     While rdo.Read
@@ -91,7 +91,8 @@ Partial Public Class winContractBillingInvoices
                     End While
                     rdo.Close()
                 End Using
-            Catch : End Try
+            Catch ex As Exception : Throw
+            End Try
 
             cboContratType.Items.Clear()
             ' Only active contract types are listed, by code only, in code order.
@@ -141,8 +142,8 @@ Partial Public Class winContractBillingInvoices
                 End Using
             Else
                 cboDepartment.SelectedIndex = 0
-                cboDepartment.Visibility = Visibility.Visible
-                lblDepartment.Visibility = Visibility.Visible
+                cboDepartment.Visibility = Visibility.Hidden
+                lblDepartment.Visibility = Visibility.Hidden
             End If
 
             oTaxCodes = New Tax.clTaxCodes(Tax.modTxFunctions.PL_TaxType.IsSales, mSystemVariables.cn)
