@@ -24,10 +24,10 @@ Partial Public Class winContractBillingInvoices
         If Len(Me.txtCustomerNumber.Text) = 0 Then Exit Sub
         Dim decMinQtyWeightandVolumetric As Decimal = 0
 
-        ' Any exception not handled inside the item loop ends here with no message.
+        ' Any exception not handled inside the item loop ends here and is shown in the error dialog.
+        Dim oInvPicker As frmInvPickerNew = Nothing
         Try
             '' Call in the Invoice Picker
-            Dim oInvPicker As frmInvPickerNew
             ' Entry modes beyond 0 to 2 open the combined item, service and journal picker.
             Select Case PL_UserSettings.SalesEntryMode
                 Case PL_PurchSalesModeType.Items '0
@@ -62,6 +62,7 @@ Partial Public Class winContractBillingInvoices
             If oInvPicker.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 Dim decQty As Decimal = 1
                 Dim intGridRow As Integer = tableView1.FocusedRowHandle
+                Dim intFirstGridRow As Integer = intGridRow
 
                 For Each item As frmInvPickerNew.SelectedItem In oInvPicker.SelectedItems
 
@@ -73,6 +74,13 @@ Partial Public Class winContractBillingInvoices
                     ' A row not yet marked inserted is filled in place. A blank row is appended
                     ' only when the last source row is already filled, so the next picked item has
                     ' a row to land on. Focus is then put back on the target row.
+                    ' A later item whose target row is already inserted goes to a blank row at the end.
+                    If intGridRow <> intFirstGridRow AndAlso CBool(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("blnIsInserted"))) Then
+                        Dim oTargetItems As ObservableCollection(Of TestObject) = CType(Me.dgDocItems.ItemsSource, ObservableCollection(Of TestObject))
+                        If oTargetItems(oTargetItems.Count - 1).blnIsInserted Then Me.tableView1.AddNewRow()
+                        intGridRow = Me.dgDocItems.GetRowHandleByListIndex(oTargetItems.Count - 1)
+                        tableView1.FocusedRowHandle = intGridRow
+                    End If
                     If Not CBool(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("blnIsInserted"))) Then
                         Dim oLineItems As ObservableCollection(Of TestObject) = CType(Me.dgDocItems.ItemsSource, ObservableCollection(Of TestObject))
                         If oLineItems IsNot Nothing AndAlso oLineItems.Count > 0 AndAlso
@@ -202,11 +210,10 @@ Partial Public Class winContractBillingInvoices
                                     "ELSE ISNULL((SELECT ISNULL(SUM(CASE INV.decSumOnHand WHEN 0 THEN 0 ELSE INV.decSumValue / INV.decSumOnHand END),0) FROM tblInvBOM BOM INNER JOIN tblInv INV ON BOM.strPartItemNumber = INV.strPartNumber " & _
                                     "WHERE BOM.strPartNumber = tblInv.strPartNumber),0) " & _
                                     "END AS bitAutoBuildMAMain" & _
-                                   " FROM tblInv LEFT OUTER JOIN tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber" & _
+                                   " FROM tblInv LEFT OUTER JOIN tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber AND tblInvPrice.strPricelist = @SQPricelist" & _
                                    " LEFT OUTER JOIN tblPricelists ON tblInvPrice.strPricelist = tblPricelists.strPricelist" & _
                                    " LEFT JOIN tblInvSerialTypes ON tblInv.strInvSerialType = tblInvSerialTypes.strInvSerialType" & _
                                    " WHERE (tblInv.strPartNumber = @SQPart OR tblInv.strBarCode = @SQBarCode OR tblInv.strBarCode2 = @SQBarCode)" & _
-                                   " AND (tblInvPrice.strPricelist = @SQPricelist OR tblInvPrice.strPricelist IS NULL)" & _
                                    " AND tblInv.bitInactive = 0 "
 
 
@@ -255,12 +262,13 @@ Partial Public Class winContractBillingInvoices
                         'Find the price per date of document
                         Dim decSellPrice As Nullable(Of Decimal) = Nothing
 
-                        ' Any failure in the date-based price lookup is treated as "no price", and
-                        ' the line is then priced at 0.
+                        ' A failure in the date-based price lookup is passed on to the item error
+                        ' handler below.
                         Try
                             decSellPrice = GetPricebyDocDate(strPartNumber, Me.dtpCreateDate.DateTime, Me.strCustomerPricelist)
                         Catch
                             decSellPrice = Nothing
+                            Throw
                         End Try
 
                         Using reader As SqlDataReader = oCmd.ExecuteReader
@@ -486,13 +494,13 @@ Partial Public Class winContractBillingInvoices
                             Else
                                 ' The item was not found, or is inactive, or is hidden by category
                                 ' security. The code is kept as the next picker search unless this
-                                ' is a discount line. Exit Sub skips the remaining picked items.
+                                ' is a discount line. The remaining picked items are still processed.
                                 reader.Close()
                                 Beep()
                                 If blnDiscountLine = False Then
                                     strAutoSearch = strPartNumber
                                 End If
-                                Exit Sub
+                                Continue For
                             End If
 
                             reader.Close()
@@ -500,14 +508,11 @@ Partial Public Class winContractBillingInvoices
                         ' The discount is reset before the matrix lookup, so no value from an
                         ' earlier item remains.
                         Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strDiscount"), Math.Round(CDec(0), 2))
-                        ' This uses the quantity before the whole-number rounding on the next
-                        ' line, so the two cells can disagree. Example: quantity 2.5 and factor 12
-                        ' give 30.0000 here, while the quantity cell then shows "2". Types other
+                        ' Example: quantity 2.5 and factor 12 give 30.0000 here. Types other
                         ' than 1 and 4 were reset to 1 × -1 and get -1.
                         Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strDiscountTax"), Math.Round(CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))) * CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strStockQty"))), 4))
-                        ' Math.Round rounds halves to even, so 2.5 becomes 2 and 3.5 becomes 4.
-                        ' The quantity is stored back as text.
-                        Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strQty"), Math.Round(CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))), 0).ToString)
+                        ' The quantity is rounded to two decimals and stored back as text.
+                        Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strQty"), Math.Round(CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))), 2).ToString)
                         ' Discount comes from the matrix for the customer's category against the
                         ' item's category. Only the first matching row is read, and no row means 0
                         ' %.
@@ -606,7 +611,8 @@ Partial Public Class winContractBillingInvoices
                         blnGridEntered = False
                     End Try
                     Me.dgDocItems.RefreshRow(intGridRow)
-                    ' Each following item goes to the next row handle. After the loop, intGridRow
+                    ' Each following item goes to the next row handle unless that row is already
+                    ' inserted. After the loop, intGridRow
                     ' - 1 is the last filled row.
                     intGridRow += 1
                     tableView1.CommitEditing()
@@ -669,7 +675,9 @@ Partial Public Class winContractBillingInvoices
             End If
 
         Catch ex As Exception
-
+            ErrorDialog.Show(ex, parentForm, False)
+        Finally
+            If oInvPicker IsNot Nothing Then oInvPicker.Dispose()
         End Try
     End Sub
 

@@ -260,6 +260,7 @@ namespace DevExpress.Xpf.Grid
         internal bool IsValidRowHandle(int rowHandle) => rowHandle >= 0 && rowHandle < Rows.Count;
         public object GetRow(int rowHandle) => IsValidRowHandle(rowHandle) ? Rows[rowHandle] : null;
         public int GetListIndexByRowHandle(int rowHandle) => IsValidRowHandle(rowHandle) ? rowHandle : -1;
+        public int GetRowHandleByListIndex(int listIndex) => IsValidRowHandle(listIndex) ? listIndex : InvalidRowHandle;
         public int FindRowByValue(string fieldName, object value)
         {
             for (int i = 0; i < Rows.Count; i++) if (Equals(GetCellValue(i, fieldName), value)) return i;
