@@ -151,6 +151,9 @@ Partial Public Class winContractBillingInvoices
             cmd.Parameters.AddWithValue("@SQPricelist", strCustomerPricelist).SqlDbType = SqlDbType.NVarChar
             cmd.Parameters.AddWithValue("@SQGPCalcInvLevel", GPCalcInvLevel).SqlDbType = SqlDbType.Int
             cmd.Parameters.AddWithValue("@SQGPCalcLPP", GPCalcLPP).SqlDbType = SqlDbType.Int
+            If strDefaultInvLocation = Nothing Then
+                strDefaultInvLocation = PL_oCurrentUser.DefaultInvLocation
+            End If
             cmd.Parameters.AddWithValue("@SQLocName", strDefaultInvLocation).SqlDbType = SqlDbType.NVarChar
 
             ' Any failure while looking up the dated price is treated as no price, which leaves
@@ -287,9 +290,9 @@ Partial Public Class winContractBillingInvoices
                     Else
                         dgDocItems.SetCellValue(intGridRowHandle, dgDocItems.Columns("strQty"), Decimal.One)
                         ' Items that are neither inventory nor labour get quantity 1 and stock
-                        ' quantity -1, so the later strDiscountTax recalculation gives 1 × -1 =
-                        ' -1.
-                        dgDocItems.SetCellValue(intGridRowHandle, dgDocItems.Columns("strStockQty"), -Decimal.One)
+                        ' quantity 1, so the later strDiscountTax recalculation gives 1 × 1 =
+                        ' 1.
+                        dgDocItems.SetCellValue(intGridRowHandle, dgDocItems.Columns("strStockQty"), Decimal.One)
                         dgDocItems.SetCellValue(intGridRowHandle, dgDocItems.Columns("strUnit"), "Each")
                         dgDocItems.SetCellValue(intGridRowHandle, dgDocItems.Columns("strSellStockUnit"), "Each")
                     End If
@@ -324,7 +327,7 @@ Partial Public Class winContractBillingInvoices
                                                         "WHERE tblCustomers.strCustName = @SQstrCustName " &
                                                         "AND tblInv.strPartNumber = @SQstrPartNumber", cn)
             cmdDiscount.Parameters.AddWithValue("@SQstrCustName", txtCustomerNumber.Text)
-            cmdDiscount.Parameters.AddWithValue("@SQstrPartNumber", strPart)
+            cmdDiscount.Parameters.AddWithValue("@SQstrPartNumber", CType(dgDocItems.GetCellValue(intGridRowHandle, dgDocItems.Columns("strNumbers")), String))
             ' The discount comes from the matrix row matching the customer's category and the
             ' item's category. The customer is looked up by name against the customer box text.
             ' Only the first row is used, and no row means 0.
