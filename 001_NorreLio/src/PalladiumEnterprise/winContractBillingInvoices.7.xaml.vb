@@ -549,7 +549,7 @@ Partial Public Class winContractBillingInvoices
                                 & "(" & oUpsellItem.PartNumber & ") " _
                                 & oUpsellItem.PartDesc & " - " _
                                 & oCurrencyFormat.FormatNumberToCurrency(oUpsellItem.TotalPrice, strCustCurrencyCode), _
-                                System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.YesNo, System.Windows.MessageBoxImage.Question, MessageBoxDefaultButton.Button2) = MessageBoxResult.Yes Then
+                                System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.YesNo, System.Windows.MessageBoxImage.Question, System.Windows.MessageBoxResult.No) = MessageBoxResult.Yes Then
 
                         'Validate row, and add new if requried
                         ValidateGridAddNewIfNeeded()
@@ -587,6 +587,8 @@ Partial Public Class winContractBillingInvoices
         Catch ex As Exception
             ErrorDialog.Show(ex, parentForm, False)
         Finally
+
+            blnUpsellItemLoad = False
 
             Try
 
