@@ -54,11 +54,11 @@ Namespace NorreLio.PalladiumEnterprise
 
 
                         ' find out the standard cost
-                        Dim cmTotalPandC As New SqlClient.SqlCommand("SELECT ISNULL(decStandardCost,0) FROM tblInv WHERE strPartNumber = @SQPartNumber", mSystemVariables.cn)
+                        Dim cmTotalPandC As New SqlClient.SqlCommand("SELECT ISNULL(decStandardCost,0) FROM tblInv WHERE strPartNumber = @SQPartNumber OR strBarCode = @SQPartNumber OR strBarCode2 = @SQPartNumber", mSystemVariables.cn)
                         cmTotalPandC.Parameters.AddWithValue("@SQPartNumber", sPartNo)
 
-                        ' The cost is looked up by the typed text against strPartNumber only, not
-                        ' by barcode. No matching row gives 0, because CDec(Nothing) is 0.
+                        ' The cost is looked up by the typed text against strPartNumber and both
+                        ' barcode columns. No matching row gives 0, because CDec(Nothing) is 0.
                         Dim decTotalCost As Decimal = CDec(cmTotalPandC.ExecuteScalar)
 
                         ' check the inventory for the part number entered
@@ -138,11 +138,11 @@ Namespace NorreLio.PalladiumEnterprise
                         "INNER JOIN tblInv INV ON BOM.strPartItemNumber = INV.strPartNumber " &
                         "WHERE BOM.strPartNumber = tblInv.strPartNumber),0) END AS bitAutoBuildMAMain " &
                         "FROM tblInv LEFT OUTER JOIN " &
-                        "tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber LEFT OUTER JOIN " &
+                        "tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber AND tblInvPrice.strPricelist = @SQPricelist LEFT OUTER JOIN " &
                         "tblPricelists ON tblInvPrice.strPricelist = tblPricelists.strPricelist LEFT JOIN " &
                         "tblInvSerialTypes ON tblInv.strInvSerialType = tblInvSerialTypes.strInvSerialType " &
                         "WHERE (tblInv.strPartNumber = @SQPart OR tblInv.strBarCode = @SQBarCode OR tblInv.strBarCode2 = @SQBarCode) " &
-                        "AND (tblInvPrice.strPricelist = @SQPricelist OR tblInvPrice.strPricelist IS NULL) AND tblInv.bitInactive = 0 "
+                        "AND tblInv.bitInactive = 0 "
 
 
                         ' Category security applies outside BP tools mode. Categories with no
@@ -488,7 +488,7 @@ Namespace NorreLio.PalladiumEnterprise
                         End If
 
                         decthisPrice = Math.Round(((decthisPrice * decthisqty) + decDiscAmount), 2)
-                        dgDocItems.SetFocusedRowCellValue(strAmount, Math.Round(decthisPrice, 0))
+                        dgDocItems.SetFocusedRowCellValue(strAmount, Math.Round(decthisPrice, 2))
 
 
                         ' Part exemptions from tblInvEx, the customer exemptions and the form's
@@ -574,7 +574,7 @@ Namespace NorreLio.PalladiumEnterprise
 
                     blnDTLinesChanged = True
 
-                    If CDec(dgDocItems.GetFocusedRowCellValue("strQty")) = 0 And CDec(dgDocItems.GetFocusedRowCellValue("strQty")) <> 0 Then
+                    If CDec(dgDocItems.GetFocusedRowCellValue("strQty")) = 0 Then
                         dgDocItems.SetFocusedRowCellValue("strQty", CDec(1))
                         System.Windows.MessageBox.Show("Quantity Cannot Be Zero", System.Windows.Forms.Application.ProductName, System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Warning)
                     ElseIf CDec(dgDocItems.GetCellValue(Row, 4)) < 0 Then
