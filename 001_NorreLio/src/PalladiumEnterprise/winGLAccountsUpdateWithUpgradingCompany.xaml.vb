@@ -170,7 +170,7 @@ Public Class winGLAccountsUpdateWithUpgradingCompany
                 '   add -
                 If intSegLength1 <= 8 Then
                     '   take first segment of acct number according to length of 1 segment from DB
-                    Dim fstSeg As String = acct.intGLNumber.Substring(0, intSegLength1 - 1)
+                    Dim fstSeg As String = acct.intGLNumber.Substring(0, intSegLength1)
                     '   take 2nd segment of acct number according to length of both segments from DB
                     Dim scndSeg As String = acct.intGLNumber.Substring(intSegLength1, intSegLength2)
                     '   put it together 
@@ -333,7 +333,7 @@ Public Class winGLAccountsUpdateWithUpgradingCompany
                 If decodedAccountNumber.intAccType = 1 Then
 
                     ' A class code outside its type's range throws here. The Catch below then
-                    ' shows it, and the grid is never bound. Types other than 1-5 leave
+                    ' passes it to the caller, and the grid is never bound. Types other than 1-5 leave
                     ' strAccountClass unset, and row validation then demands a class.
                     decodedAccountNumber.strAccountClass = lstAssets(decodedAccountNumber.intAccClass)
 
@@ -421,7 +421,7 @@ Public Class winGLAccountsUpdateWithUpgradingCompany
             If (connection Is Nothing) Or (transaction Is Nothing) Then
                 ErrorDialog.Show(ex, parentForm, False)
             ElseIf (connection IsNot Nothing) And (transaction IsNot Nothing) Then
-                ErrorDialog.Show(ex, parentForm, False)
+                Throw ex
             End If
         End Try
     End Sub
@@ -645,21 +645,21 @@ Public Class winGLAccountsUpdateWithUpgradingCompany
                 End If
             Next
         Catch ex As Exception
-            ErrorDialog.Show(ex, parentForm, False)
+            Throw ex
         End Try
     End Sub
 
     Public Sub UpdateNewAccountNumbers(connection As SqlConnection, transaction As SqlTransaction)
         Try
             ' Account-number constraints are dropped before the bulk update and re-added after it.
-            ' If the update throws, the re-add is skipped and the error is only shown in a dialog.
+            ' If the update throws, the re-add is skipped and the error is passed to the caller.
             dal.AccountNumberRelatedConstraint_Drop(connection, transaction)
             ' The cast needs ItemsSource to be the BindingList(Of Account) set by the conversion.
             Dim tbl = clCommonFunctions.GetAccountTable(CType(dgNewAccountNumbers.ItemsSource, BindingList(Of Account)))
             dal.AccountNumbers_Update(tbl, connection, transaction)
             dal.AccountNumberRelatedConstraint_Add(connection, transaction)
         Catch ex As Exception
-            ErrorDialog.Show(ex, parentForm, False)
+            Throw ex
         End Try
 
     End Sub
@@ -777,7 +777,7 @@ Public Class winGLAccountsUpdateWithUpgradingCompany
                 Dim acctValuesFrom As String() = newGLNumber.Split("-"c)
 
                 ' check if account is in range
-                If CDbl(acctValuesFrom(0)) >= objAcctTypeRangeOrd And CDbl(acctValuesFrom(0)) >= objAcctTypeRangeOrg Then
+                If CDbl(acctValuesFrom(0)) < objAcctTypeRangeOrd Or CDbl(acctValuesFrom(0)) > objAcctTypeRangeOrg Then
                     ' if not in range then remove Account class selection from object (update in UI using CVT)
                     TryCast(dgNewAccountNumbers.GetRow(e.RowHandle), Account).strAccountClass = String.Empty
                     Exit Sub
