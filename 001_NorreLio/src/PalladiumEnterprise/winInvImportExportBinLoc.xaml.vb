@@ -499,7 +499,6 @@ Namespace NorreLio.PalladiumEnterprise
                                                                       & "AND tblInvExtBin.lngBinID = Z.lngBinID", cn, myTrans)
                             cmdSelectDefault.ExecuteNonQuery()
                         End If
-                        myTrans.Commit()
                         ' This runs only when the single-bin pass above was skipped. It clears
                         ' bitDefault on this part's links at this location whose bin has no
                         ' matching tblInvLocBin row.
@@ -519,6 +518,9 @@ Namespace NorreLio.PalladiumEnterprise
                                 End If
                             Next cntLine
                         End If
+                        myTrans.Commit()
+                        myTrans = Nothing
+                        result = System.Windows.Forms.DialogResult.OK
                         MainForm.RefreshAllForms()
                     Catch ex As SqlException When ex.Number = 547
                         Try
