@@ -161,6 +161,7 @@ Public Class winInvImportExportCust
         Dim rowIndex As Integer
         Dim dt As New DataTable
         Dim ds As New DataSet
+        Dim srcCols As New System.Collections.Generic.List(Of Integer)
         'add column names
         If c1flexImport.Cols.Count > 0 Then
             For colIndex = 0 To c1flexImport.Cols.Count - 1
@@ -168,6 +169,7 @@ Public Class winInvImportExportCust
                 ' from row 1 onward.
                 If c1flexImport.Rows(0)(colIndex) <> String.Empty Then
                     dt.Columns.Add(c1flexImport.Rows(0)(colIndex))
+                    srcCols.Add(colIndex)
                 End If
             Next
         End If
@@ -176,7 +178,7 @@ Public Class winInvImportExportCust
             For rowIndex = 1 To c1flexImport.Rows.Count - 1
                 Dim dataRow As DataRow = dt.NewRow()
                 For colIndex = 0 To dt.Columns.Count - 1
-                    dataRow(colIndex) = c1flexImport.Rows(rowIndex).Item(colIndex)
+                    dataRow(colIndex) = c1flexImport.Rows(rowIndex).Item(srcCols(colIndex))
                 Next
                 dt.Rows.Add(dataRow)
             Next
