@@ -245,9 +245,10 @@ Partial Public Class winInvLocBin
             End If
         End If
         If listInvBinExtAll.Where(Function(x) x.bitDefault).Count <> 1 Then
-            ' The row handle is used as a list index here, so this relies on grid rows being in
-            ' list order. If no bin is default, the row just edited becomes the default.
-            listInvBinExtAll(tempRowHandle).bitDefault = True
+            ' The edited row is taken from the grid by its row handle. If no bin is default, the
+            ' row just edited becomes the default when it is allowed.
+            Dim editedBin = TryCast(dgDetails.GetRow(tempRowHandle), Global.Palladium.DAL.InvBinExt)
+            If editedBin IsNot Nothing AndAlso editedBin.bitAllowed Then editedBin.bitDefault = True
         End If
 
         Return True
