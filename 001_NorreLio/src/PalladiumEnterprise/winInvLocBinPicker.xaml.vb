@@ -202,6 +202,7 @@ Public Class winInvLocBinPicker
             ' In the multiple modes a double-click assigns the whole transaction quantity to the
             ' focused bin and zeroes every other bin.
             Case InvLocationBinPickerModuleType.MultipleAddQty, InvLocationBinPickerModuleType.MultipleIssueQty
+                Dim objFocusedBinCode As Object = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("strBinCode"))
                 If Not dtLocationBin Is Nothing Then
                     For intQtyRows As Integer = 0 To dtLocationBin.Rows.Count - 1
                         dtLocationBin.Rows(intQtyRows)("decIssueQty") = 0D
@@ -211,6 +212,7 @@ Public Class winInvLocBinPicker
                 ' Rebinding to the full table drops any search filter, so the assigned values go
                 ' into dtLocationBin rather than a filtered copy.
                 dgDetails.ItemsSource = dtLocationBin
+                tableView1.FocusedRowHandle = dgDetails.FindRowByValue("strBinCode", objFocusedBinCode)
                 dgDetails.SetFocusedRowCellValue("decIssueQty", decTransactionQty)
                 dgDetails.SetFocusedRowCellValue("decOldQty", decTransactionQty)
         End Select
@@ -361,7 +363,7 @@ Public Class winInvLocBinPicker
                 Return False
             Else
                 strBinName = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("strBinCode"))
-                decAvail = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("decAvail"))
+                decAvailQty = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("decAvail"))
                 decMaxQty = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("decMaximumQty"))
                 lngBinId = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("lngBinId"))
                 Return True
@@ -395,6 +397,9 @@ Public Class winInvLocBinPicker
                             MessageBox.Show("Selected bin do not have sufficient quantity.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation)
                             Return False
                         End If
+                        strBinName = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("strBinCode"))
+                        decMaxQty = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("decMaximumQty"))
+                        lngBinId = dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns("lngBinId"))
                     Else
                         MessageBox.Show("Selected bin do not have sufficient quantity.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation)
                         Return False
@@ -474,7 +479,7 @@ Public Class winInvLocBinPicker
                 For i As Integer = 0 To dtLocationBin.Rows.Count - 1
                     ' Only non-zero quantities above available are checked. BOM items, or items
                     ' that are not serial when negative stock is allowed, may go below zero.
-                    If CDec(IIf(IsDBNull(dtLocationBin.Rows(i)("decIssueQty")), 0, dtLocationBin.Rows(i)("decIssueQty"))) > CDec(dtLocationBin.Rows(i)("decAvail")) And dtLocationBin.Rows(i)("decIssueQty") <> 0 Then
+                    If CDec(IIf(IsDBNull(dtLocationBin.Rows(i)("decIssueQty")), 0, dtLocationBin.Rows(i)("decIssueQty"))) > CDec(dtLocationBin.Rows(i)("decAvail")) And CDec(IIf(IsDBNull(dtLocationBin.Rows(i)("decIssueQty")), 0, dtLocationBin.Rows(i)("decIssueQty"))) <> 0 Then
                         If blnConversionDA = False Then
                             If Not blnIsBOM AndAlso (Not blnAllowNegInv Or CBool(dtLocationBin.Rows(i)("bitInvSerialType"))) Then
                                 MessageBox.Show("Issue quantity should be less than available quantity.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Exclamation)
