@@ -218,6 +218,7 @@ Partial Public Class winItemNumberingLookupSetup
             Return isUsed
         Catch ex As Exception
             ErrorDialog.Show(ex, parentForm, False)
+            Return True
         End Try
 
 
