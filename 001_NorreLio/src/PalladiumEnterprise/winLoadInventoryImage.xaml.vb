@@ -310,6 +310,7 @@ Public Class winLoadInventoryImage
                 For Each _invImage As Global.Palladium.DAL.InvImage In _listInvImageLoaded
 
                     If _invImage.listImages.Count > 0 Then
+                        Dim _firstRow As Integer = _listInvImage.Count
                         For Each image As Global.Palladium.DAL.Images In _invImage.listImages
                             Dim _inv As New Global.Palladium.DAL.InvImage
                             _inv.imageID = image.imageID
@@ -321,10 +322,10 @@ Public Class winLoadInventoryImage
                             _listInvImage.Add(_inv)
                         Next
 
-                        ' If no row collected so far is marked default, the first collected row
-                        ' becomes the default.
-                        If _listInvImage.Where(Function(x) x.isDefaultImage = 1).Count <= 0 Then
-                            _listInvImage.FirstOrDefault.isDefaultImage = 1
+                        ' If no row collected for this item is marked default, the item's first
+                        ' row becomes the default.
+                        If _listInvImage.Skip(_firstRow).Where(Function(x) x.isDefaultImage = 1).Count <= 0 Then
+                            _listInvImage(_firstRow).isDefaultImage = 1
                         End If
                     End If
 
@@ -402,6 +403,7 @@ Public Class winLoadInventoryImage
                             _listInvImage.listImages = New List(Of Global.Palladium.DAL.Images)
                         End If
                         Dim a_image As New Bitmap(_dlg.FileNames(imageCount))
+                        a_image.Dispose()
 
                         ' New images are added as non-default; the default is settled after the
                         ' loop.
@@ -409,7 +411,7 @@ Public Class winLoadInventoryImage
                         _listInvImage.imageCount = _listInvImage.listImages.Count
                     Next
 
-                    If listInventoryImage.Where(Function(a) a.strPartNumber = CType(dgLoadInvImage.SelectedItem, Global.Palladium.DAL.InvImage).strPartNumber & a.isDefaultImage = 1).Count <= 0 Then
+                    If _listInvImage.listImages.Where(Function(a) a.isDefault).Count <= 0 Then
 
                         listInventoryImage.Where(Function(a) a.strPartNumber = CType(dgLoadInvImage.SelectedItem, Global.Palladium.DAL.InvImage).strPartNumber).FirstOrDefault.listImages.FirstOrDefault.isDefault = True
                     End If
