@@ -135,7 +135,7 @@ Public Class cb
     Private Sub ButtonPartNumber_Click(sender As Object, e As RoutedEventArgs)
         Try
             ' The picker is seeded with the focused row's current part number.
-            Dim frmInvPickerNew As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", CStr(dgDocItems.GetCellValue(tableView1.FocusedRowHandle, Me.dgDocItems.Columns("strPartNumber"))), False, "REGULAR", "", False, False, "", False, "")
+            Using frmInvPickerNew As New frmInvPickerNew(frmInvPickerNew.InvTypeFind.Item, "", CStr(dgDocItems.GetCellValue(tableView1.FocusedRowHandle, Me.dgDocItems.Columns("strPartNumber"))), False, "REGULAR", "", False, False, "", False, "")
 
             frmInvPickerNew.ShowList = True
             'Display the form
@@ -155,7 +155,7 @@ Public Class cb
                 PopulateResultsToGrid(tableView1.FocusedRowHandle + intCount, _item)
                 intCount += 1
             Next
-            frmInvPickerNew.Dispose()
+            End Using
         Catch ex As Exception
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, New Form(), False)
@@ -204,7 +204,7 @@ Public Class cb
                             dgDocItems.SetCellValue(e.RowHandle, Me.dgDocItems.Columns("strDesc"), "")
                             dgDocItems.SetCellValue(e.RowHandle, Me.dgDocItems.Columns("strCategory"), "")
                             dgDocItems.SetCellValue(e.RowHandle, Me.dgDocItems.Columns("strUnit"), "")
-                            dgDocItems.SetCellValue(e.RowHandle, Me.dgDocItems.Columns("decBudgetQty"), "")
+                            dgDocItems.SetCellValue(e.RowHandle, Me.dgDocItems.Columns("decBudgetQty"), 0D)
                         Else
                             ' Set before any cell is written, because writing strPartNumber at the
                             ' next step raises this event again.
@@ -323,9 +323,10 @@ Public Class cb
 
                 Dim menu = TryCast(tableView1.GridMenu.MenuInfo, GridCellMenuInfo)
                 ' Exit the method if the menu invoked on the row headers and column headers.
+                If menu Is Nothing OrElse menu.Row Is Nothing Then Exit Sub
 
-                If CLng(dgDocItems.GetFocusedRowCellValue("lngID")) <> 0 Then
-                    dal.EmpMaterialProfileDT_Delete(CLng(dgDocItems.GetFocusedRowCellValue("lngID")))
+                If CLng(dgDocItems.GetCellValue(menu.Row.RowHandle.Value, "lngID")) <> 0 Then
+                    dal.EmpMaterialProfileDT_Delete(CLng(dgDocItems.GetCellValue(menu.Row.RowHandle.Value, "lngID")))
                 End If
 
                 If menu IsNot Nothing AndAlso menu.Row IsNot Nothing Then
