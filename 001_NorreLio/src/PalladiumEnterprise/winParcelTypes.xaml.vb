@@ -157,6 +157,15 @@ Public Class winParcelTypes
             winParcelType.nudLength.Value = CDec(dgDetails.GetCellValue(nValue, dgDetails.Columns("decLength")).ToString)
             winParcelType.nudWidth.Value = CDec(dgDetails.GetCellValue(nValue, dgDetails.Columns("decWidth")).ToString)
 
+            If cn.State = ConnectionState.Closed Then
+                cn.Open()
+            End If
+            Using cmdInactive As New SqlClient.SqlCommand("select bitInactive from tblParcelType where strParcelType = @SQOldName", cn)
+                cmdInactive.Parameters.AddWithValue("@SQOldName", strCurrentCode)
+                Dim objInactive As Object = cmdInactive.ExecuteScalar()
+                winParcelType.chkInactive.IsChecked = (objInactive IsNot Nothing AndAlso Not IsDBNull(objInactive) AndAlso CBool(objInactive))
+            End Using
+
 
             Dim rtn As Boolean? = winParcelType.ShowDialog
 
