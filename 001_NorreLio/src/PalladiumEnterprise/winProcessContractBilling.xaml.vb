@@ -214,9 +214,9 @@ Public Class winProcessContractBilling
                     Dim FrmLocal As New frmSales(frmSales.SalesType.Invoice, False, False, False, "", "")
                     Dim frmDocItems As New winContractBillingInvoices
                     ' A failure while filling the form is caught at 885 and ends the run. Failures
-                    ' in recording, delivery or the date update fall to the empty Catch at the end
-                    ' of this Try, and the run moves on to the next contract. If that happens
-                    ' before 938, this contract's dates are not moved.
+                    ' before the invoice is recorded fall to the Catch at the end of this Try, and
+                    ' the run moves on to the next contract. A failure once it is recorded is
+                    ' shown and ends the run, and this contract's dates may not have been moved.
                     Try
                         ' dteNextInvoiceDate is the date being billed. It becomes the document
                         ' date, the base for the next date (932) and the last processed date
@@ -1035,10 +1035,11 @@ Public Class winProcessContractBilling
                             Loop
                             ' This keys on a non-zero percentage alone, not on
                             ' blnAllowAnnualIncrease. The record click on frmDocItems also needs
-                            ' the start date reached. The invoice gets bitNoPODRequired = 1 and
+                            ' blnAllowAnnualIncrease and the start date reached, as frmDocItems is
+                            ' filled only then. The invoice gets bitNoPODRequired = 1 and
                             ' its POD controls turned off for every contract with a percentage.
                             If intContractPriceIncrease <> 0 Then
-                                If DateTime.Now >= dtpIncreaseStartDate Then
+                                If blnAllowAnnualIncrease AndAlso DateTime.Now >= dtpIncreaseStartDate Then
                                     'Force a recalculations afterwards...
                                     frmDocItems.btnRecord.RaiseEvent(New RoutedEventArgs(Windows.Controls.Primitives.ButtonBase.ClickEvent))
                                 End If
@@ -1096,7 +1097,10 @@ Public Class winProcessContractBilling
                         End If
                         'Catches the error thrown by flxsalesafteredit when the qty is > stock on hand.
                     Catch ex As Exception
-
+                        If Not FrmLocal.btnRecord.Enabled Then
+                            ErrorDialog.Show(ex, parentForm, False)
+                            Exit Sub
+                        End If
                     End Try
                 End If
             Next
@@ -1127,8 +1131,8 @@ Public Class winProcessContractBilling
     ''' <summary>
     ''' This works out the next billing date from the date just billed and the contract type's
     ''' intChargeonFreqType. Type 1 adds a week, 2 bills monthly on intChargeonDay, 3 adds three
-    ''' months, 4 six months and 5 a year. Type 0, any other value, no matching row or any error
-    ''' leaves the result at DateTime.MinValue. When several detail lines match, the last row read
+    ''' months, 4 six months and 5 a year. Type 0, any other value or no matching row throws, and
+    ''' any error is passed on to the caller. When several detail lines match, the last row read
     ''' decides.
     ''' </summary>
     Function getNextInvoiceDate(ByVal strContDocID As String, ByVal dteProcessDate As DateTime) As DateTime
@@ -1164,7 +1168,7 @@ Public Class winProcessContractBilling
                         ' month and charge day 15 gives the 15th of the next. AddMonths clamps, so
                         ' a 31st moves to the last day of a shorter next month. A day the billed
                         ' month lacks, such as 31 in a 30-day month, makes the constructor throw,
-                        ' and the function returns DateTime.MinValue.
+                        ' and the error is passed on to the caller.
                         If ChargeDay <> 29 Then
                             If ChargeDay <= LastProcessedDay Then
                                 NextInvoiceDate = (New DateTime(LastProcessedYear, LastProcessedMonth, ChargeDay)).AddMonths(1).Date
@@ -1204,12 +1208,14 @@ Public Class winProcessContractBilling
 
             End Using
         Catch
+            Throw
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then cn.Close()
             Catch
             End Try
         End Try
+        If dteNextDate = DateTime.MinValue Then Throw New InvalidOperationException("No next invoice date could be worked out for contract " & strContDocID & ".")
         Return dteNextDate
     End Function
 #End Region
@@ -1317,9 +1323,9 @@ Public Class winProcessContractBilling
                 If txtSearch.Text.Length <> 0 And source.Rows(source.Rows.IndexOf(_select(0))).Item("Selected") = True Then
                     ' During a search the grid shows a copy made by CopyToDataTable, so a tick
                     ' changes only the copy. This writes it back to dtInvoiceDocDT, which the
-                    ' processing loop reads. The row changed is the first master row whose
-                    ' contract number contains this one.
-                    Dim tmpSearch As DataRow() = dtInvoiceDocDT.[Select](Convert.ToString(Convert.ToString(Convert.ToString("strContDocID LIKE '%") & _select(0).ItemArray.GetValue(7)) + Convert.ToString("%'")))
+                    ' processing loop reads. The row changed is the master row with the same
+                    ' Id.
+                    Dim tmpSearch As DataRow() = dtInvoiceDocDT.[Select](Convert.ToString("Id = '") & _select(0).ItemArray.GetValue(0).ToString() & "'")
                     tmpSearch(0)("Selected") = True
                 End If
 
@@ -1339,7 +1345,7 @@ Public Class winProcessContractBilling
                 ' This writes an untick on the filtered copy back to dtInvoiceDocDT, as 1127 does
                 ' for ticks.
                 If txtSearch.Text.Length <> 0 And source.Rows(source.Rows.IndexOf(_select(0))).Item("Selected") = False Then
-                    Dim tmpSearch As DataRow() = dtInvoiceDocDT.[Select](Convert.ToString(Convert.ToString(Convert.ToString("strContDocID LIKE '%") & _select(0).ItemArray.GetValue(7)) + Convert.ToString("%'")))
+                    Dim tmpSearch As DataRow() = dtInvoiceDocDT.[Select](Convert.ToString("Id = '") & _select(0).ItemArray.GetValue(0).ToString() & "'")
                     tmpSearch(0)("Selected") = False
                 End If
 
@@ -1354,7 +1360,16 @@ Public Class winProcessContractBilling
     Private Sub cboContratType_SelectionChanged(sender As Object, e As Windows.Controls.SelectionChangedEventArgs)
         txtSearch.Text = ""
         If cboContratType.SelectedIndex >= 0 Then
-            RefreshForm(cboContratType.SelectedIndex)
+            Try
+                RefreshForm(cboContratType.SelectedIndex)
+            Catch ex As Exception
+                ErrorDialog.Show(ex, parentForm, False)
+            Finally
+                Try
+                    If cn.State <> ConnectionState.Closed Then cn.Close()
+                Catch
+                End Try
+            End Try
         End If
 
     End Sub
