@@ -279,9 +279,10 @@ Partial Public Class winPurchaseReorder
                 ' read or converted keeps its stored bytes, since the error is swallowed.
                 For Each SQLReader As DataRow In myDataSet.Tables(2).Rows
                     If Not IsDBNull(SQLReader("imgLogo")) Then
-                        Dim strImagePath As Object = New Bitmap(New MemoryStream(CType(SQLReader("imgLogo"), Byte())))   'pic logo
-                        'convert the image, resize, then convert to a byte array (second last parameter 100 is the quality to preserve)
-                        SQLReader("imgLogo") = ImageHelper.ConvertImage(CType(strImagePath, Bitmap), 120, 120, 100, "")
+                        Using msLogo As New MemoryStream(CType(SQLReader("imgLogo"), Byte())), strImagePath As New Bitmap(msLogo)   'pic logo
+                            'convert the image, resize, then convert to a byte array (second last parameter 100 is the quality to preserve)
+                            SQLReader("imgLogo") = ImageHelper.ConvertImage(CType(strImagePath, Bitmap), 120, 120, 100, "")
+                        End Using
                     End If
                 Next
             Catch
@@ -292,9 +293,10 @@ Partial Public Class winPurchaseReorder
             For Each SQLReader As DataRow In myDataSet.Tables(3).Rows
                 If Not IsDBNull(SQLReader("strExtendedDesc")) Then
                     'The DataBase Field is not Null
-                    Dim rtControl As DevExpress.XtraRichEdit.RichEditControl = New DevExpress.XtraRichEdit.RichEditControl
-                    rtControl.HtmlText = CType(SQLReader("strExtendedDesc"), String)
-                    SQLReader("strExtendedDesc") = rtControl.Text
+                    Using rtControl As DevExpress.XtraRichEdit.RichEditControl = New DevExpress.XtraRichEdit.RichEditControl
+                        rtControl.HtmlText = CType(SQLReader("strExtendedDesc"), String)
+                        SQLReader("strExtendedDesc") = rtControl.Text
+                    End Using
                 End If
             Next
             Return myDataSet
@@ -391,8 +393,8 @@ Partial Public Class winPurchaseReorder
             End If
 
             ' The copy count text is converted implicitly. Non-numeric text throws and nothing is
-            ' marked printed. Zero or a negative number prints nothing but still marks the
-            ' document printed below.
+            ' marked printed. Zero or a negative number prints nothing and the document is not
+            ' marked printed below.
             For i = 1 To Me.txtNoCopies.Text
                 ActiveReports.PrintExtension.Print(aReport, True, True)
             Next
@@ -401,6 +403,8 @@ Partial Public Class winPurchaseReorder
 
             GC.WaitForPendingFinalizers()
             GC.Collect()
+
+            If i = 1 Then Exit Sub
 
             ' SET ORDERS REPORT PRINTED
             Dim cmdUpdate As New SqlClient.SqlCommand("UPDATE tblReOrderDoc SET bitPrinted = 1 WHERE strOrdDocID = @SQDocID", cn)
@@ -517,9 +521,10 @@ Partial Public Class winPurchaseReorder
             Dim _AttachedDocumentListViewItem As New System.Windows.Forms.ListViewItem(Path.GetFileName(obj.strFileName))
 
             'get the file offline so we can display its icon
-            Dim strOfflineFileName = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) + "\" + Path.GetFileName(obj.strFileName)
-            ' Each attachment is written to InternetCache under its own file name so its icon can
-            ' be read. Two attachments with the same name share one file and one image key.
+            Dim strOfflineFileName = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) + "\" + Path.GetRandomFileName() + "\" + Path.GetFileName(obj.strFileName)
+            Directory.CreateDirectory(Path.GetDirectoryName(strOfflineFileName))
+            ' Each attachment is written to InternetCache under its own file name, in a folder of
+            ' its own, so its icon can be read. Two attachments with the same name share one image key.
             IO.File.WriteAllBytes(strOfflineFileName, obj.varFile)
             Dim iconForFile As System.Drawing.Icon = System.Drawing.Icon.ExtractAssociatedIcon(strOfflineFileName)
             GF1.ImageList1.Images.Add(Path.GetFileName(obj.strFileName), iconForFile)
