@@ -105,7 +105,7 @@ Partial Public Class winPurchaseReorder
             "INV.decSumOnHand decOnHand ," &
             "INV.decSumAlloc SalesOrder ," &
             "INV.decSumOnOrder PurchaseOrder ," &
-            "Isnull(Isnull(decEconomicOrderQty, 0) * ceiling(((((decSumOnHand + decSumOnOrder) - (intReorderQty + decSumAlloc + decSumManuf)) * - 1))) / decBuyToStock / ( SELECT CASE WHEN decEconomicOrderQty = 0 THEN NULL ELSE decEconomicOrderQty END ) * decBuyToStock, 0) ToOrderBuy ," &
+            "Isnull(Isnull(decEconomicOrderQty, 0) * ceiling((CASE WHEN ((decSumOnHand + decSumOnOrder) - (intReorderQty + decSumAlloc + decSumManuf)) < 0 THEN (((decSumOnHand + decSumOnOrder) - (intReorderQty + decSumAlloc + decSumManuf)) * - 1) ELSE 0 END) / decBuyToStock / ( SELECT CASE WHEN decEconomicOrderQty = 0 THEN NULL ELSE decEconomicOrderQty END )) * decBuyToStock, 0) ToOrderBuy ," &
             "INV.decMinimumOrderQuantity ," &
             "ISNULL(( SELECT CASE WHEN (decPrice) > 0 THEN decPrice ELSE tblInv.decLastPPUnit END FROM tblInvVend INNER JOIN tblInv ON tblInv.strPartNumber = tblInvVend.strPartNumber WHERE tblInv.strPartNumber = Inv.strPartNumber AND tblInvVend.bitPreferred = 1 )," &
                     " 0) AS VendPrice ," &
