@@ -64,11 +64,11 @@ Partial Public Class winPurchaseReorder
                 If PartNumber = "" Then Continue For
                 Vendor = Convert.ToString(dgDetails.GetCellValue(iRow, dgDetails.Columns.Item("strVendName")))
 
-                If Vendor = "0" Or Vendor = "" Then
+                If Vendor = "0" Or Vendor.Trim = "" Then
                     Throw New InvalidUserOperationException("Line #" & (iRow + 1) & " Does Not Have a Item Vendor.")
                 End If
-                ' A vendor of only spaces gets past the check above but skips the quantity and tax
-                ' checks and does not set boolExist.
+                ' A vendor of only spaces is stopped by the check above, so every row that gets
+                ' here runs the quantity and tax checks and sets boolExist.
                 If Vendor.Trim <> String.Empty Then
                     boolExist = True
                     ' CDec on a blank cell raises InvalidCastException, which the Catch shows in
