@@ -20,12 +20,12 @@ Partial Public Class winPurchaseReorder
     ''' purchase form per vendor, one at a time, then locks and closes this window.
     ''' </summary>
     Private Function SaveRecords()
+        Dim trans As SqlTransaction
+        trans = Nothing
         Try
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
             End If
-            Dim trans As SqlTransaction
-            trans = Nothing
             Try
                 'Create/update all parts, descriptions, locations
                 GetNextDocNumber()
@@ -68,7 +68,7 @@ Partial Public Class winPurchaseReorder
                     End If
                 Next
 
-                Dim decSubTotal As Decimal = 0
+                Dim decSubTotal As Decimal = decTotal
                 decSubTotal = Math.Round(decSubTotal, 2)
                 Dim decVATTotal As Decimal = 0
                 decVATTotal = Math.Round(decVATTotal, 2)
@@ -123,6 +123,7 @@ Partial Public Class winPurchaseReorder
             Catch ex As SqlException When ex.Number = 2627
                 ' handle duplicate key in table
                 trans.Rollback()
+                Throw
             Catch ex As Exception
                 Throw ex
             End Try
@@ -224,7 +225,7 @@ Partial Public Class winPurchaseReorder
                         Dim decVendorDisc As Decimal = CDec(dgDetails.GetCellValue(i, dgDetails.Columns.Item("VendDisc")))
                         dr("decDiscountPer") = decVendorDisc
 
-                        dr("decDiscountAmount") = decVendorDisc
+                        dr("decDiscountAmount") = CDec(dgDetails.GetCellValue(i, dgDetails.Columns.Item("decAmount"))) * decVendorDisc / 100
 
                         If oTaxCodes.TaxNotSetup = False Then
 
@@ -425,6 +426,9 @@ Partial Public Class winPurchaseReorder
 
 
         Catch ex As Exception
+            If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then
+                trans.Rollback()
+            End If
             Dim frm As New Windows.Forms.Form
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, frm, False)
