@@ -317,7 +317,7 @@ Partial Public Class winPurchaseReorder
                 ' department are set on every call.
                 If blnAPAutoDefDocRef = False Then
                     'Terms
-                    cboTerms.SelectedIndex = cboTerms.FindName(rsVendor(0))
+                    cboTerms.SelectedIndex = cboTerms.Items.IndexOf(rsVendor(0).ToString)
                     cboTerms.IsEnabled = True
 
                     'dept
@@ -458,6 +458,8 @@ Partial Public Class winPurchaseReorder
         Catch ex As Exception
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, New Form, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
     End Sub
 
@@ -514,6 +516,8 @@ Partial Public Class winPurchaseReorder
         Catch ex As Exception
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, New Form, False)
+        Finally
+            If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
 
     End Sub
