@@ -308,9 +308,9 @@ Partial Public Class winPurchaseReorder
                 oRow(3) = oTaxLine.DetailLine(n).Included
                 oRow(4) = oTaxLine.DetailLine(n).ItemIsExempt
                 oRow(5) = oTaxLine.DetailLine(n).SourceIsExempt
-                ' When the row already has a non-zero TaxRate, every detail row starts with that
-                ' total rather than with its own computed amount.
-                If CDec(dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns.Item("TaxRate")).ToString) > 0 Then
+                ' When the tax code has a single line and the row already has a non-zero TaxRate,
+                ' that line starts with the row total rather than with its own computed amount.
+                If oTaxLine.Count = 1 AndAlso CDec(dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns.Item("TaxRate")).ToString) > 0 Then
                     oRow(6) = CDec(dgDetails.GetCellValue(tableView1.FocusedRowHandle, dgDetails.Columns.Item("TaxRate")).ToString)
                 Else
                     oRow(6) = oTaxLine.DetailLine(n).ReturnTaxAmount
