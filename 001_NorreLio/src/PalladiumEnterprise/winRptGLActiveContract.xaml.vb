@@ -183,8 +183,9 @@ Public Class winRptGLActiveContract
             Return
 
         Catch ex As Exception
-            ' On failure the error is shown here and not rethrown, so the caller goes on with
-            ' whatever rows were read before it.
+            ' On failure the error is shown here and not rethrown, and any rows read before it are
+            ' discarded, so the caller sees an empty result.
+            myDataSet.Clear()
             Dim objChildErrorDialog As New DXChildErrorDialog
             objChildErrorDialog.Show(ex, False)
             objChildErrorDialog.ShowDialog()
