@@ -177,6 +177,11 @@ Public Class winSalesBOM
         Catch ex As Exception
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, New Form(), False)
+        Finally
+            Try
+                If cn.State <> ConnectionState.Closed Then cn.Close()
+            Catch
+            End Try
         End Try
     End Sub
 
@@ -211,14 +216,17 @@ Public Class winSalesBOM
             If menu IsNot Nothing AndAlso menu.Row IsNot Nothing Then
                 ' With more than one row, the focused row is deleted. The last remaining row is
                 ' deleted and replaced by a new blank row, so the grid is never left empty.
+                Dim intDeletedRow As Integer
                 If dgDocItems.VisibleRowCount <> 1 Then
-                    tableView1.DeleteRow(tableView1.FocusedRowHandle)
+                    intDeletedRow = tableView1.FocusedRowHandle
+                    tableView1.DeleteRow(intDeletedRow)
                     tableView1.UpdateLayout()
                 Else
-                    tableView1.DeleteRow(menu.Row.RowHandle.Value)
+                    intDeletedRow = menu.Row.RowHandle.Value
+                    tableView1.DeleteRow(intDeletedRow)
                     tableView1.AddNewRow()
                 End If
-                AdjustQtyOnRowDelete(tableView1.FocusedRowHandle)
+                AdjustQtyOnRowDelete(intDeletedRow)
             End If
 
             CalculateBomQtyAndTotalQty()
@@ -250,6 +258,7 @@ Public Class winSalesBOM
                 ' decOldQty is the baseline CheckQuantityAvailable compares against to decide
                 ' whether bins must be picked again.
                 dr.decOldQty = dr.decQty
+                SetDecimal(dr.strItemPartNumber)
                 dr.decAmount = Math.Round(dr.decQty.Value * dr.decSelling.Value, intDecPlaces)
             Next
         Else
@@ -435,8 +444,8 @@ Public Class winSalesBOM
 
                     intCount = intCount + 1
                 Next
-                itemSearch.Dispose()
             End If
+            itemSearch.Dispose()
 
         Catch ex As Exception
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
@@ -784,7 +793,10 @@ Public Class winSalesBOM
                 End Using
                 blnLoading = False
 
-            Catch
+            Catch ex As Exception
+                blnLoading = False
+                ErrorDialog.StartPosition = FormStartPosition.CenterScreen
+                ErrorDialog.Show(ex, New Form(), False)
             Finally
                 Try
                     If cn.State <> ConnectionState.Closed Then cn.Close()
@@ -1301,11 +1313,11 @@ Public Class winSalesBOM
             ' TransactionType 0 and StockPick open the picker to issue quantities; CreditNote and
             ' DeliveryAdvice open it to add quantities.
             If TransactionType = 0 Then
-                frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleIssueQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row)).ToList, False, "", "", False, False, False, False, False, False, 0D)
+                frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleIssueQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, False, "", "", False, False, False, False, False, False, 0D)
             ElseIf TransactionType = frmSales.SalesType.CreditNote Then
-                frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleAddQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row)).ToList, False, "", "", False, False, False, False, False, False, 0D)
+                frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleAddQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, False, "", "", False, False, False, False, False, False, 0D)
             ElseIf TransactionType = frmSales.SalesType.DeliveryAdvice Then
-                frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleAddQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row)).ToList, False, "", "", False, False, False, False, False, False, 0D)
+                frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleAddQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, False, "", "", False, False, False, False, False, False, 0D)
             ElseIf TransactionType = frmSales.SalesType.StockPick Then
                 frmLocBin = New winInvLocBinPicker(InvLocationBinPickerModuleType.MultipleIssueQty, strPartNumber, strLocName, decQty, listInvBinExtRowId.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, listInvBinExt.Where(Function(x) x.intRowId.Equals(row + 1)).ToList, False, "", "", False, True, False, False, False, False, 0D)
 
@@ -1376,9 +1388,9 @@ Public Class winSalesBOM
         ' Every quantity the deleted row had issued goes back to decAvail, then the row's
         ' assignments are dropped.
         For Each item As InvBinExt In listInvBinExtRowId.Where(Function(x) x.intRowId = row + 1).ToList
-            ' The match ignores intRowId, so the quantity goes back to the first listInvBinExt
-            ' entry for that location, part and bin.
-            Dim index As Integer = listInvBinExt.FindIndex(Function(x) x.strLocName.Equals(item.strLocName) And x.strPartNumber.ToLower.Equals(item.strPartNumber.ToLower) And x.strBinCode.Equals(item.strBinCode))
+            ' The match includes intRowId, so the quantity goes back to the deleted row's own
+            ' listInvBinExt entry for that location, part and bin.
+            Dim index As Integer = listInvBinExt.FindIndex(Function(x) x.strLocName.Equals(item.strLocName) And x.strPartNumber.ToLower.Equals(item.strPartNumber.ToLower) And x.strBinCode.Equals(item.strBinCode) And x.intRowId.Equals(item.intRowId))
             If index > -1 Then
                 listInvBinExt(index).decAvail += item.decIssueQty
             End If
