@@ -29,8 +29,10 @@ Public Class winVendorReconPicker
     End Sub
 
     Public Function fillGridData(Optional bitAddColumns As Boolean = False)
+        Dim bitOpenedHere As Boolean = False
         If cn.State <> ConnectionState.Open Then
             cn.Open()
+            bitOpenedHere = True
         End If
         Try
             If oDal Is Nothing Then oDal = New DAL(Settings.mSysVariables.PL_CurrentConnectionString)
@@ -48,6 +50,8 @@ Public Class winVendorReconPicker
             Dim fdummy As New Form
             ErrorDialog.StartPosition = FormStartPosition.CenterScreen
             ErrorDialog.Show(ex, fdummy, False)
+        Finally
+            If bitOpenedHere Then cn.Close()
         End Try
     End Function
 
