@@ -48,11 +48,11 @@ Namespace NorreLio.PalladiumEnterprise
         ''' </summary>
         Public Function fillGridData(Optional bitAddColumns As Boolean = False)
 
-            If cn.State <> ConnectionState.Open Then
-                cn.Open()
-            End If
-
             Try
+                If cn.State <> ConnectionState.Open Then
+                    cn.Open()
+                End If
+
                 If dal Is Nothing Then
                     dal = New Global.Palladium.DAL.DAL(Settings.mSysVariables.PL_CurrentConnectionString)
                 End If
@@ -60,10 +60,10 @@ Namespace NorreLio.PalladiumEnterprise
                 Dim datable As DataTable = dal.VenRecon_SelectAll(dtpReconDate.DateTime, blnIsInactive)
 
                 If datable.Rows.Count > 0 Then
-                    ' Reason columns are added only on the first fill. Later refreshes keep the
+                    ' Reason columns are added only on the first fill that returns rows. Later refreshes keep the
                     ' existing columns and reason list, so a refresh returning different reason
                     ' columns adds no new ones.
-                    If bitAddColumns = True Then
+                    If bitAddColumns = True OrElse strVenReconReasons Is Nothing Then
                         strVenReconReasons = New List(Of String)
 
                         ' Every column from index 9 onward is treated as an adjustment-reason
@@ -186,7 +186,7 @@ Namespace NorreLio.PalladiumEnterprise
                     If oReconciliationMessage.bitIsrecorded = True Then
                         strSelectedVendors &= strVendName & ","
                     End If
-                    If strSelectedVendors.Length > 0 Then
+                    If strSelectedVendors.Length > 0 AndAlso Me.dgDetails.ItemsSource IsNot Nothing Then
                         ' Names are stored with a trailing comma, which is dropped before
                         ' splitting. For example, "A,B," becomes {"A","B"}.
                         Dim Vendors() As String = strSelectedVendors.Substring(0, strSelectedVendors.Length - 1).Split(",")
