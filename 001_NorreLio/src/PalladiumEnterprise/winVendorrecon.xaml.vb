@@ -170,6 +170,7 @@ Namespace NorreLio.PalladiumEnterprise
             ' A new GUID on every reset keys the attachments of a recon that has no id yet.
             ' mnuFileRecord_Click moves them to the recorded key.
             strTempGuid = Guid.NewGuid().ToString()
+            lngVendorReconId = 0
 
             lblVariance.Foreground = Brushes.Black
             lblVariance.FontWeight = FontWeights.Normal
@@ -505,12 +506,14 @@ Namespace NorreLio.PalladiumEnterprise
 
         End Sub
         ''' <summary>
-        ''' Uses the shared connection cn, opening it when it is closed and leaving the closing to
-        ''' the caller.
+        ''' Uses the shared connection cn. A closed connection is opened for the count and closed
+        ''' again; an open one is left open for the caller.
         ''' </summary>
         Private Function changeAttachFilelabel() As Object
+            Dim blnOpened As Boolean = False
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
+                blnOpened = True
             End If
             Dim cmd As New SqlCommand("prGetDocumentCount", cn)
             cmd.CommandType = CommandType.StoredProcedure
@@ -524,6 +527,9 @@ Namespace NorreLio.PalladiumEnterprise
 
             Else
                 lblAttachFile.Content = String.Format("Attach Files ({0})", intDocCount)
+            End If
+            If blnOpened AndAlso cn.State <> ConnectionState.Closed Then
+                cn.Close()
             End If
         End Function
 
