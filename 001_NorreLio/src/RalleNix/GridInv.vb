@@ -98,7 +98,7 @@ Public Class GridInv
 
     Public Shared Function LoadItems() As List(Of GridInv)
         Dim list As New List(Of GridInv)
-        ' Errors are swallowed here, so the caller gets the rows read up to the failure.
+        ' Errors are passed on to the caller once the connection has been closed.
         Try
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
@@ -122,6 +122,7 @@ Public Class GridInv
                 Loop
             End Using
         Catch ex As Exception
+            Throw
         Finally
             If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
@@ -130,7 +131,7 @@ Public Class GridInv
     ' Save Item
     Public Sub Save()
         ' Writes one item by part number in its own transaction on the shared connection.
-        Dim cnTransaction As SqlTransaction
+        Dim cnTransaction As SqlTransaction = Nothing
         Try
             If cn.State <> ConnectionState.Open Then
                 cn.Open()
@@ -161,7 +162,8 @@ Public Class GridInv
 
             cnTransaction.Commit()
         Catch ex As Exception
-            cnTransaction.Rollback()
+            If cnTransaction IsNot Nothing Then cnTransaction.Rollback()
+            Throw
         Finally
             If cn.State <> ConnectionState.Closed Then cn.Close()
         End Try
