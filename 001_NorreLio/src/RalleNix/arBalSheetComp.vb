@@ -682,7 +682,7 @@ Public Class arBalSheetComp
         Me.Grouptotal1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
         Me.Grouptotal1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-space: nowrap; ddo-wrap-mode: nowrap"
         Me.Grouptotal1.SummaryGroup = "GroupHeaderSection1"
-        Me.Grouptotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+        Me.Grouptotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
         Me.Grouptotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.Grouptotal1.Text = "{#Grouptotal}"
         Me.Grouptotal1.Top = 0.08333334!
@@ -700,7 +700,7 @@ Public Class arBalSheetComp
         Me.GroupTotal21.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
         Me.GroupTotal21.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-space: nowrap; ddo-wrap-mode: nowrap"
         Me.GroupTotal21.SummaryGroup = "GroupHeaderSection1"
-        Me.GroupTotal21.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+        Me.GroupTotal21.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
         Me.GroupTotal21.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.GroupTotal21.Text = "{#GroupTotal2}"
         Me.GroupTotal21.Top = 0.08333334!
