@@ -447,7 +447,7 @@ Public Class arBudgetBalSheet
     "space: nowrap; ddo-wrap-mode: nowrap"
         Me.Grouptotal1.SummaryGroup = "GroupHeaderSection1"
         Me.Grouptotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
-        Me.Grouptotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageCount
+        Me.Grouptotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.Grouptotal1.Text = "{#Grouptotal}"
         Me.Grouptotal1.Top = 0.08333334!
         Me.Grouptotal1.Width = 1.653!
@@ -464,7 +464,7 @@ Public Class arBudgetBalSheet
     "space: nowrap; ddo-wrap-mode: nowrap"
         Me.BudgetTotal1.SummaryGroup = "GroupHeaderSection1"
         Me.BudgetTotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
-        Me.BudgetTotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageCount
+        Me.BudgetTotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.BudgetTotal1.Text = "{#BudgetTotal}"
         Me.BudgetTotal1.Top = 0.08333334!
         Me.BudgetTotal1.Width = 1.958!
@@ -481,7 +481,7 @@ Public Class arBudgetBalSheet
     "space: nowrap; ddo-wrap-mode: nowrap"
         Me.VarianceTotal1.SummaryGroup = "GroupHeaderSection1"
         Me.VarianceTotal1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
-        Me.VarianceTotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageCount
+        Me.VarianceTotal1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.VarianceTotal1.Text = "{#VarianceTotal}"
         Me.VarianceTotal1.Top = 0.08333334!
         Me.VarianceTotal1.Width = 2.004!
