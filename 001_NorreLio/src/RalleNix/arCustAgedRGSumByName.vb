@@ -62,9 +62,9 @@ Public Class arCustAgedRGSumByName
         If CBool(DueDate.Value) Then
             ' The suffix is inserted after the word "Summary". If the title lacks that word, it
             ' stays unchanged.
-            Text13.Text = Text13.Text.Replace("Summary", "Summary (Document Due Date)")
+            Text13.Text = Text13.Text.Replace("Summary (Document Due Date)", "Summary").Replace("Summary", "Summary (Document Due Date)")
         Else
-            Text13.Text = Text13.Text.Replace("Summary", "Summary (Document Date)")
+            Text13.Text = Text13.Text.Replace("Summary (Document Date)", "Summary").Replace("Summary", "Summary (Document Date)")
         End If
     End Sub
 
