@@ -4,6 +4,8 @@ Public Class arCustTran
     Private Sub GroupHeaderSection1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format
         If GroupNameCurrency1.Text = "" Then
             GroupHeaderSection1.Visible = False
+        Else
+            GroupHeaderSection1.Visible = True
         End If
 
     End Sub
@@ -21,6 +23,8 @@ Public Class arCustTran
     Private Sub GroupHeaderSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeaderSection2.Format
         If GroupHeaderSection1.Visible = False Then
             GroupNameCustomername1.Left = 0.0
+        Else
+            GroupNameCustomername1.Left = mCustomerNameLeft
         End If
     End Sub
 
@@ -37,15 +41,23 @@ Public Class arCustTran
             Else
                 Credit1.HyperLink = Nothing
             End If
+        Else
+            Debit1.HyperLink = Nothing
+            Credit1.HyperLink = Nothing
         End If
 
     End Sub
+
+    Private mCustomerNameLeft As Single
+    Private mTotalCustomerNameLeft As Single
 
     ''' <summary>
     ''' Any DecimalPlaces value other than 2, including the default "0", gives whole numbers. For
     ''' example, 1234.5 prints as "1,234.50" or "1,235".
     ''' </summary>
     Private Sub arCustTran_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
+        mCustomerNameLeft = GroupNameCustomername1.Left
+        mTotalCustomerNameLeft = TotalCustomername1.Left
         If DecimalPlaces.Value = 2 Then
             Debit1.OutputFormat = "#,##0.00"
             Credit1.OutputFormat = "#,##0.00"
@@ -73,6 +85,8 @@ Public Class arCustTran
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
         If GroupHeaderSection1.Visible = False Then
             TotalCustomername1.Left = 0.0
+        Else
+            TotalCustomername1.Left = mTotalCustomerNameLeft
         End If
     End Sub
 
