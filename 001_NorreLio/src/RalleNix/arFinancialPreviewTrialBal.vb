@@ -838,12 +838,12 @@ Public Class arFinancialPreviewTrialBal
             ' These running totals only grow while detail rows are formatted. The report footer is
             ' formatted after every detail row, so the net income there sees complete sums for
             ' types 4 and 5.
-            TotalRevenueDebits.Value = TotalRevenueDebits.Value + Me.Fields("Debits").Value
-            TotalRevenueCredits.Value = TotalRevenueCredits.Value + Me.Fields("Credits").Value
+            TotalRevenueDebits.Value = TotalRevenueDebits.Value + IIf(IsDBNull(Me.Fields("Debits").Value), 0, Me.Fields("Debits").Value)
+            TotalRevenueCredits.Value = TotalRevenueCredits.Value + IIf(IsDBNull(Me.Fields("Credits").Value), 0, Me.Fields("Credits").Value)
             RevenueCount.Value = RevenueCount.Value + 1
         ElseIf Me.Fields("Type").Value = 5 Then
-            TotalExpenseDebits.Value = TotalExpenseDebits.Value + Me.Fields("Debits").Value
-            TotalExpenseCredits.Value = TotalExpenseCredits.Value + Me.Fields("Credits").Value
+            TotalExpenseDebits.Value = TotalExpenseDebits.Value + IIf(IsDBNull(Me.Fields("Debits").Value), 0, Me.Fields("Debits").Value)
+            TotalExpenseCredits.Value = TotalExpenseCredits.Value + IIf(IsDBNull(Me.Fields("Credits").Value), 0, Me.Fields("Credits").Value)
             ExpenseCount.Value = ExpenseCount.Value + 1
         End If
 
