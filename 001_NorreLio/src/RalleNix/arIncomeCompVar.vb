@@ -182,7 +182,7 @@ Public Class arIncomeCompVar
     ''' this footer formats.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
-        If Fields("GroupSeq").Value = 2 Then
+        If Fields("GroupSeq").Value = 1 Then
             GroupSeqTotal1.Value = (TotalRevenueGP.Value - TotalCostOfSales.Value)
             GroupSeqTotal21.Value = (TotalRevenueGP2.Value - TotalCostOfSales2.Value)
         ElseIf Fields("GroupSeq").Value = 3 Then
