@@ -336,7 +336,7 @@ Partial Public Class arOpenReqIssueCenter
     "de: nowrap"
         Me.txtGrpTotalAmount.SummaryGroup = "GroupHeaderSection1"
         Me.txtGrpTotalAmount.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
-        Me.txtGrpTotalAmount.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageTotal
+        Me.txtGrpTotalAmount.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.txtGrpTotalAmount.Text = "Grp Tot Amount"
         Me.txtGrpTotalAmount.Top = 0.0!
         Me.txtGrpTotalAmount.Width = 1.415!
