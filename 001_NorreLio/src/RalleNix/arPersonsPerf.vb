@@ -79,7 +79,7 @@ Public Class arPersonsPerf
     Private Sub Section3_Format(sender As Object, e As EventArgs) Handles Section3.Format
         ' The same control prints every row, so a row without a document clears the link rather
         ' than keeping the previous row's link.
-        If Fields("Document").Value <> "" Then
+        If Not IsDBNull(Fields("Document").Value) AndAlso Fields("Document").Value <> "" Then
             Me.TotalSales1.HyperLink = CStr(Fields("Document").Value)
         Else
             Me.TotalSales1.HyperLink = Nothing
