@@ -532,7 +532,7 @@ Public Partial Class arSerialNumberTrackingItemNew
         'Qtycalc
         '
         Me.Qtycalc.DefaultValue = Nothing
-        Me.Qtycalc.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.Date
+        Me.Qtycalc.FieldType = GrapeCity.ActiveReports.Data.FieldTypeEnum.Double
         Me.Qtycalc.Formula = "(intStatus =1)?decQty:((intStatus=2)?decQty*-1:0)"
         Me.Qtycalc.Name = "Qtycalc"
         Me.Qtycalc.Tag = Nothing
