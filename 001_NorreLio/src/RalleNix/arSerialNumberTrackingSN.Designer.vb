@@ -564,13 +564,13 @@ Partial Public Class arSerialNumberTrackingSN
         Me.SumofQuantity1.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
         Me.SumofQuantity1.Border.TopStyle = GrapeCity.ActiveReports.BorderLineStyle.Solid
         Me.SumofQuantity1.CanGrow = False
-        Me.SumofQuantity1.DataField = "decQty"
+        Me.SumofQuantity1.DataField = "QtyCalc"
         Me.SumofQuantity1.Height = 0.15F
         Me.SumofQuantity1.Left = 9.39F
         Me.SumofQuantity1.Name = "SumofQuantity1"
         Me.SumofQuantity1.Style = "background-color: White; color: Black; font-size: 8pt; font-weight: bold; text-align: right"
         Me.SumofQuantity1.SummaryGroup = "GroupHeaderSection2"
-        Me.SumofQuantity1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+        Me.SumofQuantity1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
         Me.SumofQuantity1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.SumofQuantity1.Text = "Sum ({@Quantity}, {tblSerialNumberTracking.strPartNumber})"
         Me.SumofQuantity1.Top = 0F
