@@ -5,7 +5,7 @@ Imports Palladium.Common
 Namespace NorreLio.PalladiumEnterprise
 Partial Public Class arSerialNumberTrackingSN
     ''' <summary>
-    ''' Running decQty total for the current location, cleared in the location footer.
+    ''' Running signed quantity total for the current location, cleared in the location footer.
     ''' </summary>
     Dim decLocationTotal As Decimal = 0
 
@@ -96,7 +96,7 @@ Partial Public Class arSerialNumberTrackingSN
                 Quantity1.OutputFormat = "#,##0.0000"
         End Select
 
-        Quantity1.Value = Me.Fields("decQty").Value
+        Quantity1.Value = QtyCalc.Value
 
         decLocationTotal = decLocationTotal + Quantity1.Value
 
@@ -143,6 +143,8 @@ Partial Public Class arSerialNumberTrackingSN
         '========== SET THE QUANTITY FORMAT WITH ROUNDING TO REMOVE FLOATING POINT ERRORS
 
 
+        SumofQuantity2.Value = decLocationTotal
+
         Select Case SumofQuantity2.Value
             Case Math.Round(SumofQuantity2.Value, 0)
                 SumofQuantity2.OutputFormat = "#,##0"
@@ -156,8 +158,8 @@ Partial Public Class arSerialNumberTrackingSN
                 SumofQuantity2.OutputFormat = "#,##0.0000"
         End Select
 
-        ' The location total shown is decLocationTotal, the decQty sum from the detail rows. It
-        ' replaces the subtotal after its format was chosen.
+        ' The location total shown is decLocationTotal, the signed quantity sum from the detail
+        ' rows. It replaces the subtotal before its format is chosen.
         SumofQuantity2.Value = decLocationTotal
 
         ' Cleared here so the next location starts from zero.
