@@ -149,6 +149,7 @@ Me.TotalDebits1.DataField = "Debits"
 Me.TotalDebits1.Height = 0.1456667!
 Me.TotalDebits1.Left = 4.538!
 Me.TotalDebits1.Name = "TotalDebits1"
+Me.TotalDebits1.OutputFormat = resources.GetString("TotalCredits1.OutputFormat")
 Me.TotalDebits1.Padding = New GrapeCity.ActiveReports.PaddingEx(0, 0, 1, 0)
 Me.TotalDebits1.Style = "background-color: White; color: Black; font-size: 6.75pt; text-align: right; w"& _ 
     "hite-space: nowrap; ddo-shrink-to-fit: none; ddo-wrap-mode: nowrap"
