@@ -151,8 +151,8 @@ Partial Class arTrialBalDept
         Me.TotalDebits1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
             "space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
         Me.TotalDebits1.SummaryGroup = "GroupHeaderSection1"
-        Me.TotalDebits1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
-        Me.TotalDebits1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageTotal
+        Me.TotalDebits1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
+        Me.TotalDebits1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.TotalDebits1.Text = "{#TotalDebits}"
         Me.TotalDebits1.Top = 0.0!
         Me.TotalDebits1.Width = 1.5!
@@ -171,8 +171,8 @@ Partial Class arTrialBalDept
         Me.TotalCredits1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right; white-" & _
             "space: nowrap; ddo-shrink-to-fit: true; ddo-wrap-mode: nowrap"
         Me.TotalCredits1.SummaryGroup = "GroupHeaderSection1"
-        Me.TotalCredits1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
-        Me.TotalCredits1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageTotal
+        Me.TotalCredits1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
+        Me.TotalCredits1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.TotalCredits1.Text = "{#TotalCredits}"
         Me.TotalCredits1.Top = 0.0!
         Me.TotalCredits1.Width = 1.499667!
