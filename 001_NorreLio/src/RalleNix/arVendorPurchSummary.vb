@@ -683,6 +683,8 @@ Public Class arVendorPurchSummary
         ' number joined by ";", so a handler reading it must split on that character.
         If IsNumeric(Fields("TotalCost").Value) And Fields("TotalCost").Value <> 0 Then
             TotalCost1.HyperLink = Fields("strVendName").Value.ToString + ";" + Fields("PartNumber").Value
+        Else
+            TotalCost1.HyperLink = Nothing
         End If
     End Sub
 
