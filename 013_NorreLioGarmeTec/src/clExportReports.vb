@@ -128,7 +128,7 @@ Public Class clExportReports
         lstFilePaths = New List(Of String)
 
         'Get the folder
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) + "_" + String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".xls")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) + "_" + String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".xls")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -149,7 +149,7 @@ Public Class clExportReports
 
             xe.Export(report, strFilePath)
         Catch ex As Exception
-
+            Throw
         End Try
 
         If strSubject = "" Then
@@ -175,7 +175,7 @@ Public Class clExportReports
         lstFilePaths = New List(Of String)
 
         'Get the folder
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) + "_" + String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".pdf")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) + "_" + String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".pdf")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -189,7 +189,7 @@ Public Class clExportReports
 
             xe.Export(report, strFilePath)
         Catch ex As Exception
-
+            Throw
         End Try
 
         If strSubject = "" Then

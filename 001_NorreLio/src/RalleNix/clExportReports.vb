@@ -23,9 +23,8 @@ Public Class clExportReports
     End Enum
 
     ''' <summary>
-    ''' Extra attachments for the next EmailReport. Every Crystal or ActiveReports export replaces
-    ''' it. In email mode it refers to the caller's list, not a copy. The OLAP exports never reset
-    ''' it, so they send whatever list the previous export left.
+    ''' Extra attachments for the next EmailReport. Every Crystal, ActiveReports and OLAP export
+    ''' replaces it. In email mode it refers to the caller's list, not a copy.
     ''' </summary>
     Private Shared lstFilePaths As List(Of String)
 
@@ -85,7 +84,8 @@ Public Class clExportReports
             End If
 
         Catch ex As Exception
-            'Silently failing
+            ' The error is shown and an empty password is returned.
+            mSystemVariables.ErrorDialog.Show(ex, mSystemVariables.MainForm, False)
         End Try
 
         Return String.Empty
@@ -102,9 +102,9 @@ Public Class clExportReports
         lstFilePaths = New List(Of String)
 
         Dim Report As ReportDocument
-        ' hh is the 12-hour clock, so the stamp carries no AM/PM. A report name "Sales/Q1" becomes
+        ' HH is the 24-hour clock. A report name "Sales/Q1" becomes
         ' "SalesQ1_<stamp>.pdf" in the temp folder.
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".pdf")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".pdf")
 
         ' In email mode the caller's list, possibly Nothing, becomes the attachment list.
         ' Otherwise the list is left empty.
@@ -268,7 +268,7 @@ Public Class clExportReports
                                            Optional struserPwd As String = "", Optional IsEncryptFile As Boolean = False, Optional PasswordModule As EnumPasswordType = EnumPasswordType.None)
 
         lstFilePaths = New List(Of String)
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".pdf")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".pdf")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -307,7 +307,7 @@ Public Class clExportReports
     Public Shared Sub ExportToExcel(strFileName As String, report As CrystalDecisions.CrystalReports.Engine.ReportDocument, Optional blnEmail As Boolean = False, Optional PathsToFilesToAttach As List(Of String) = Nothing, Optional strSubject As String = "",
                                     Optional struserPwd As String = "", Optional IsEncryptFile As Boolean = False, Optional PasswordModule As EnumPasswordType = EnumPasswordType.None)
         lstFilePaths = New List(Of String)
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".xls")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".xls")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -345,7 +345,7 @@ Public Class clExportReports
     Public Shared Sub arSectionExportToExcel(strFileName As String, report As Object, Optional blnEmail As Boolean = False, Optional PathsToFilesToAttach As List(Of String) = Nothing, Optional strSubject As String = "", Optional blnDisplayGridLine As Boolean = False, Optional struserPwd As String = "", Optional IsEncryptFile As Boolean = False, Optional PasswordModule As EnumPasswordType = EnumPasswordType.None)
 
         lstFilePaths = New List(Of String)
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".xlsx")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".xlsx")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -388,7 +388,7 @@ Public Class clExportReports
     Public Shared Sub ExportToWord(strFileName As String, report As CrystalDecisions.CrystalReports.Engine.ReportDocument, Optional blnEmail As Boolean = False, Optional PathsToFilesToAttach As List(Of String) = Nothing, Optional strSubject As String = "",
                                    Optional struserPwd As String = "", Optional IsEncryptFile As Boolean = False, Optional PasswordModule As EnumPasswordType = EnumPasswordType.None)
         lstFilePaths = New List(Of String)
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".doc")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".doc")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -425,7 +425,7 @@ Public Class clExportReports
     ''' </summary>
     Public Shared Sub arSectionExportToWord(strFileName As String, report As Object, Optional blnEmail As Boolean = False, Optional PathsToFilesToAttach As List(Of String) = Nothing, Optional strSubject As String = "", Optional struserPwd As String = "", Optional IsEncryptFile As Boolean = False, Optional PasswordModule As EnumPasswordType = EnumPasswordType.None)
         lstFilePaths = New List(Of String)
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".doc")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".doc")
 
         If blnEmail Then
             lstFilePaths = PathsToFilesToAttach
@@ -459,8 +459,8 @@ Public Class clExportReports
     End Sub
 
     ''' <summary>
-    ''' Sends only if the file exists. lstFilePaths goes along as extra attachments. Send errors are
-    ''' ignored, so a failed send shows no message.
+    ''' Sends only if the file exists. lstFilePaths goes along as extra attachments. A failed send
+    ''' shows its error.
     ''' </summary>
     Private Shared Sub EmailReport(strSubject As String, strFilePath As String)
         Try
@@ -469,7 +469,7 @@ Public Class clExportReports
                 objEmailWorks.SendMail(strSubject, strFilePath, lstFilePaths, "")
             End If
         Catch ex As Exception
-            'Continue to next record.
+            mSystemVariables.ErrorDialog.Show(ex, mSystemVariables.MainForm, False)
         End Try
 
     End Sub
@@ -512,7 +512,7 @@ Public Class clExportReports
         Try
             ' OLAP exports write to the InternetCache folder, not the temp path, and offer no
             ' encryption. Errors after the export are ignored.
-            Dim strFilePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(viewName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".pdf")
+            Dim strFilePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(viewName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".pdf")
             Dim objPdfExport As New C1.C1Preview.Export.PdfExporter
             objPdfExport.Document = report
             objPdfExport.ShowOptions = False
@@ -525,6 +525,7 @@ Public Class clExportReports
             End Try
 
             If blnEmail Then
+                lstFilePaths = New List(Of String)
                 EmailReport(viewName, strFilePath)
             Else
                 OpenFile(strFilePath)
@@ -540,7 +541,7 @@ Public Class clExportReports
     ''' </summary>
     Public Shared Sub ExportOLAPToExcel(viewName As String, olapGrid As C1.Win.Olap.C1OlapGrid, Optional blnEmail As Boolean = False)
         Try
-            Dim strFilePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(viewName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".xls")
+            Dim strFilePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(viewName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".xls")
             Try
                 ' Saves the fixed header cells and merged ranges so the sheet keeps the grid
                 ' layout.
@@ -551,6 +552,7 @@ Public Class clExportReports
             End Try
 
             If blnEmail Then
+                lstFilePaths = New List(Of String)
                 EmailReport(viewName, strFilePath)
             Else
                 OpenFile(strFilePath)
@@ -566,7 +568,7 @@ Public Class clExportReports
     ''' </summary>
     Public Shared Sub ExportOLAPToWord(viewName As String, report As C1.Win.Olap.C1OlapPrintDocument, Optional blnEmail As Boolean = False)
         Try
-            Dim strFilePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(viewName) & "_" & String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) & ".doc")
+            Dim strFilePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(viewName) & "_" & String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) & ".doc")
             Dim objWordExport As New C1.C1Preview.Export.RtfExporter
             objWordExport.Document = report
             objWordExport.ShowOptions = False
@@ -578,6 +580,7 @@ Public Class clExportReports
             End Try
 
             If blnEmail Then
+                lstFilePaths = New List(Of String)
                 EmailReport(viewName, strFilePath)
             Else
                 OpenFile(strFilePath)
