@@ -153,9 +153,10 @@ Partial Public Class frmImportPastelConvWizard
                     End Using
                 Else
                     lblWizTermsData.Text = "Data Loaded From Pastel Partner"
-                    ' Unlike the bitEvo query, this one does not filter out NULL or blank terms.
+                    ' Unlike the bitEvo query, this one does not filter out blank terms.
                     Dim cmd As New SqlCommand("SELECT DISTINCT Z.PaymentTerms " & _
                                                   "FROM (SELECT DISTINCT PaymentTerms FROM tblUtilityPervCustomerMaster UNION ALL SELECT DISTINCT PaymentTerms FROM tblUtilityPervSupplierMaster) Z " & _
+                                                  "WHERE Z.PaymentTerms IS NOT NULL " & _
                                                         "ORDER BY Z.PaymentTerms", cn)
 
                     cmd.CommandTimeout = 900
@@ -183,7 +184,8 @@ Partial Public Class frmImportPastelConvWizard
                                                "FROM tblUtilityPervHistoryHeader " & _
                                                 "WHERE DocumentType IN (3, 4, 8, 9) " & _
                                                   "AND LTrim(RTrim(Terms)) NOT IN (SELECT DISTINCT LTrim(RTrim(Z.PaymentTerms)) " & _
-                                                    "FROM (SELECT DISTINCT PaymentTerms FROM tblUtilityPervCustomerMaster UNION ALL SELECT DISTINCT PaymentTerms FROM tblUtilityPervSupplierMaster) Z)", cn)
+                                                    "FROM (SELECT DISTINCT PaymentTerms FROM tblUtilityPervCustomerMaster UNION ALL SELECT DISTINCT PaymentTerms FROM tblUtilityPervSupplierMaster) Z " & _
+                                                    "WHERE Z.PaymentTerms IS NOT NULL)", cn)
 
                     cmdHist.CommandTimeout = 900
                     Using reader As SqlDataReader = cmdHist.ExecuteReader
@@ -388,9 +390,9 @@ Partial Public Class frmImportPastelConvWizard
             If flxAccountSetInv.Row >= 1 Then
                 strSetCode = flxAccountSetInv(flxAccountSetInv.Row, 1)
                 flxAccountSetInv.Rows.Remove(flxAccountSetInv.Row)
-                For iPos As Integer = 1 To flxAccountSetInv.Rows.Count - 1
-                    If StrComp(flxAccountSetInv(iPos, 3), strSetCode, vbTextCompare) = 0 Then
-                        flxAccountSetInv(iPos, 3) = ""
+                For iPos As Integer = 1 To flxImportInvItem.Rows.Count - 1
+                    If StrComp(flxImportInvItem(iPos, 3), strSetCode, vbTextCompare) = 0 Then
+                        flxImportInvItem(iPos, 3) = ""
                     End If
                 Next
                 BuildAccountSetsComboList()
@@ -411,9 +413,9 @@ Partial Public Class frmImportPastelConvWizard
             If flxAccountSetServ.Row >= 1 Then
                 strSetCode = flxAccountSetServ(flxAccountSetServ.Row, 1)
                 flxAccountSetServ.Rows.Remove(flxAccountSetServ.Row)
-                For iPos As Integer = 1 To flxAccountSetServ.Rows.Count - 1
-                    If StrComp(flxAccountSetServ(iPos, 3), strSetCode, vbTextCompare) = 0 Then
-                        flxAccountSetServ(iPos, 3) = ""
+                For iPos As Integer = 1 To flxImportInvService.Rows.Count - 1
+                    If StrComp(flxImportInvService(iPos, 3), strSetCode, vbTextCompare) = 0 Then
+                        flxImportInvService(iPos, 3) = ""
                     End If
                 Next
 
