@@ -99,6 +99,8 @@ Public Class frmInvLocImportExport
     Private Sub btnGetData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetData.Click
         Dim frm As New frmProgressDialog
         Try
+            btnGetData.Enabled = False
+            cboFilter.Enabled = False
             flxImportExport.Redraw = False
             flxImportExport.Rows.Count = 1
             flxImportExport.Cols.Count = 1
@@ -218,6 +220,8 @@ Public Class frmInvLocImportExport
         Finally
             ' Redraw is switched back on even after an error, otherwise the grid stays frozen.
             flxImportExport.Redraw = True
+            btnGetData.Enabled = True
+            cboFilter.Enabled = True
             Me.flxImportExport.ExtendLastCol = True
             frm.Close()
             Try
@@ -274,12 +278,6 @@ Public Class frmInvLocImportExport
     ''' </summary>
     Private Sub btnLoadFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadFile.Click
         Try
-            ' Zero columns so LoadExcel fills from column 0; the column inserted below shifts the
-            ' data to columns 1 onward.
-            flxImportExport.Rows.Count = 1
-            flxImportExport.Cols.Count = 0
-            flxImportExport.Cols.Fixed = 0
-
             If ofdExcel.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
                 Exit Sub
             End If
@@ -288,8 +286,19 @@ Public Class frmInvLocImportExport
             If Len(strFile) = 0 Then
                 Exit Sub
             End If
+
+            ' Zero columns so LoadExcel fills from column 0; the column inserted below shifts the
+            ' data to columns 1 onward.
+            flxImportExport.Rows.Count = 1
+            flxImportExport.Cols.Count = 0
+            flxImportExport.Cols.Fixed = 0
+
             Me.Cursor = Cursors.WaitCursor
             flxImportExport.LoadExcel(strFile, FileFlags.IncludeFixedCells)
+
+            If flxImportExport.Cols.Count = 0 Then
+                Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            End If
 
             'Insert our dummy column
             flxImportExport.Cols.Insert(0)
@@ -303,10 +312,6 @@ Public Class frmInvLocImportExport
                 flxImportExport(r, 0) = r
                 flxImportExport.Rows(r).Height = -1
             Next
-
-            If flxImportExport.Cols.Count = 0 Then
-                Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
-            End If
 
             ' Headers must equal the field names of the SELECT in btnGetData, in that order, in
             ' columns 1 to 7, ignoring case. A sheet with fewer than seven columns fails on
