@@ -17,6 +17,7 @@ Partial Public Class frmJournalEntry
     Private Sub DeclineTrackingDatarecord(strCurrentDocNumber As String, strReasonCode As String)
         TempBool = True
         Dim mytransaction As SqlTransaction = Nothing
+        Dim blnCommitted As Boolean = False
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             mytransaction = cn.BeginTransaction
@@ -52,6 +53,7 @@ Partial Public Class frmJournalEntry
             ' Rollback in the Catch fails on the committed transaction, that failure is swallowed,
             ' and only the original error is shown.
             mytransaction.Commit()
+            blnCommitted = True
 
             ' Check if this was the last priority or not
             Dim sqlCommand As New SqlCommand("SELECT priorityLevel FROM tblApprovalsDocLimit WHERE intApproverGroupId = @SQLGroupID AND strUserName = @SQLCurrentUser", cn)
@@ -88,8 +90,10 @@ Partial Public Class frmJournalEntry
             Catch
             End Try
         End Try
-        ' This runs after the Try block whether or not the decline committed.
-        FrmPODocsAwaitingApproval.DocsView.DeleteRow(lastclicked)
+        ' This runs after the Try block only when the decline committed.
+        If blnCommitted Then
+            FrmPODocsAwaitingApproval.DocsView.DeleteRow(lastclicked)
+        End If
         ' If anything above escapes the Try, TempBool stays True.
         TempBool = False
     End Sub
@@ -329,12 +333,7 @@ Partial Public Class frmJournalEntry
                 Catch
                     strWorkNumberCell = ""
                 End Try
-                If strWorkNumberCell.Length > 0 Then
-                    If String.IsNullOrWhiteSpace(strMsgSMS) Then
-                        ' Continue For also skips the e-mail branch for this row when the SMS
-                        ' template is empty.
-                        Continue For
-                    End If
+                If strWorkNumberCell.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(strMsgSMS) Then
                     Dim strMsg As String = strMsgSMS
                     ' strREName, when set, takes priority over the row's document number for *NN*.
                     If Not String.IsNullOrWhiteSpace(strREName) Then
