@@ -91,7 +91,7 @@ Friend Class frmPurchasesReOrderPicker
                 Using dtrDepts As SqlClient.SqlDataReader = cmdDepts.ExecuteReader
                     While dtrDepts.Read
                         ' Entries read as the department number, a space, then the description.
-                        ' RefreshForm reads the number back from the first four characters.
+                        ' RefreshForm reads the number back from the text before the first space.
                         cboDepartment.Items.Add(CStr(dtrDepts.Item(0)) & " " & CStr(dtrDepts.Item(1)))
                     End While
                     dtrDepts.Close()
@@ -279,7 +279,7 @@ Friend Class frmPurchasesReOrderPicker
                     ' This is appended after the date condition and before ORDER BY, so it stays
                     ' inside the WHERE clause.
                     strSQL &= " AND tblReOrderDoc.intDept = @SQDept"
-                    cmdCriteria.Parameters.AddWithValue("@SQDept", CInt(Mid(cboDepartment.Text, 1, 4)))
+                    cmdCriteria.Parameters.AddWithValue("@SQDept", CInt(Split(cboDepartment.Text, " ")(0)))
                 End If
 
             Else
@@ -324,6 +324,7 @@ Friend Class frmPurchasesReOrderPicker
 
             Using dtrCriteria As SqlClient.SqlDataReader = cmdCriteria.ExecuteReader
                 While dtrCriteria.Read
+                    If blnIsFilter = True AndAlso CInt(dtrCriteria.Item(9)) = 0 Then Continue While
                     With lvwPurchDocs
                         ' Sub-item order is date, document number, reference, local total, the two
                         ' filter columns when present, then the formatted amount.
@@ -332,8 +333,8 @@ Friend Class frmPurchasesReOrderPicker
                         LstItemX.SubItems.Add(CStr(dtrCriteria.Item(2)))
                         LstItemX.SubItems.Add(CStr(dtrCriteria.Item(3)))
                         If blnIsFilter = True Then
+                            LstItemX.SubItems.Add(CStr(dtrCriteria.Item(7)))
                             LstItemX.SubItems.Add(CStr(dtrCriteria.Item(8)))
-                            LstItemX.SubItems.Add(CStr(dtrCriteria.Item(9)))
                         End If
                         ' Foreign documents show decTotalF instead of decTotal, in both cases
                         ' formatted with the document's currency.
@@ -351,8 +352,8 @@ Friend Class frmPurchasesReOrderPicker
                         LstItemX.SubItems.Add(CStr(dtrCriteria.Item(2)))
                         LstItemX.SubItems.Add(CStr(dtrCriteria.Item(3)))
                         If blnIsFilter = True Then
+                            LstItemX.SubItems.Add(CStr(dtrCriteria.Item(7)))
                             LstItemX.SubItems.Add(CStr(dtrCriteria.Item(8)))
-                            LstItemX.SubItems.Add(CStr(dtrCriteria.Item(9)))
                         End If
 
                         If CBool(dtrCriteria.Item(4)) = False Then
@@ -366,13 +367,14 @@ Friend Class frmPurchasesReOrderPicker
                 dtrCriteria.Close()
             End Using
 
+            OK_Button.Visible = True
             Me.OK_Button.Enabled = False
             ' Selecting the first row raises SelectedIndexChanged, which re-enables OK in single
             ' mode.
             If Me.lvwPurchDocs.Items.Count > 0 And blnAllowMultiple = False Then Me.lvwPurchDocs.Items.Item(0).Selected = True
 
         Catch ex As Exception
-            ' Nothing in this form shows the button again, so after a failed refresh the dialog
+            ' The button stays hidden until a later refresh succeeds, so until then the dialog
             ' can only be cancelled.
             OK_Button.Visible = False
             mSystemVariables.ErrorDialog.Show(ex, Me, False)
@@ -410,6 +412,7 @@ Friend Class frmPurchasesReOrderPicker
             If Me.lvwPurchDocs.SelectedItems.Count = 0 Then
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
+                Exit Sub
             End If
         Else
             ' In multiple mode the number is taken only when exactly one row is checked. Otherwise
@@ -466,9 +469,7 @@ Friend Class frmPurchasesReOrderPicker
 
         Dim blnFound As Boolean = False
 
-        ' Empty search text exits at once. Clearing the box therefore leaves the last filtered
-        ' rows in place until the next refresh.
-        If Len(Me.txtSearch.Text) = 0 And Len(SearchText) = 0 Then Exit Sub
+        ' Empty search text shows every row from the copy again.
 
         Dim strToSearch As String = ""
         If Len(SearchText) > 0 Then
