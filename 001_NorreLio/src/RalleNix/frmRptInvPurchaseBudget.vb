@@ -137,26 +137,26 @@ Public Class frmRptInvPurchaseBudget
             sqCmd.Parameters.AddWithValue("@SQStart", OptionsForm.dtpStart.Value)
             sqCmd.Parameters.AddWithValue("@SQEnd", OptionsForm.dtpFinish.Value)
             ' Columns are copied by position, so the SELECT order must match the dataset columns.
-            ' A null in any column makes CStr, CDate or CDec throw, and the whole run fails.
+            ' A null in a date or amount column makes CDate or CDec throw, and the whole run fails.
             Using sqDR As SqlClient.SqlDataReader = sqCmd.ExecuteReader
                 While sqDR.Read
                     With aDs
                         Dim dr As DataRow
                         dr = .tblInvPurchaseTargets.Rows.Add()
-                        dr(0) = CStr(sqDR.Item(0))  'strPartNumber
-                        dr(1) = CStr(sqDR.Item(1))  'strDesc
-                        dr(2) = CStr(sqDR.Item(2))  'strVendName
+                        dr(0) = sqDR.Item(0).ToString()  'strPartNumber
+                        dr(1) = sqDR.Item(1).ToString()  'strDesc
+                        dr(2) = sqDR.Item(2).ToString()  'strVendName
                         dr(3) = CDate(sqDR.Item(3))  'dteDate
-                        dr(4) = CStr(sqDR.Item(4))   'strDocNumber
+                        dr(4) = sqDR.Item(4).ToString()   'strDocNumber
                         dr(5) = CDec(sqDR.Item(5))   'decYearToDateBudget
                         dr(6) = CDec(sqDR.Item(6))   'decPeriodBudget
                         dr(7) = CDec(sqDR.Item(7))   'decPeriodCommitment
                         dr(8) = CDec(sqDR.Item(8))   'decPeriodVariance
                         dr(9) = CDec(sqDR.Item(9))   'decAmount
-                        dr(10) = CStr(sqDR.Item(10))   'strReference
-                        dr(11) = CStr(sqDR.Item(11))   'strApprovedBy
-                        dr(12) = CStr(sqDR.Item(12))   'strReasonCode
-                        dr(13) = CStr(sqDR.Item(13))   'strVendDesc
+                        dr(10) = sqDR.Item(10).ToString()   'strReference
+                        dr(11) = sqDR.Item(11).ToString()   'strApprovedBy
+                        dr(12) = sqDR.Item(12).ToString()   'strReasonCode
+                        dr(13) = sqDR.Item(13).ToString()   'strVendDesc
                     End With
                 End While
                 'Close the cursor
