@@ -40,6 +40,13 @@ Public Class frmRptManSerialLotOutOfSeqSetup
             MessageBox.Show("Start date cannot be after ending date.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Else
+            ' The report reads the selected jobs, and a date change reloads the list with none
+            ' selected, so with All Jobs every listed job is selected here.
+            If optAll.Checked = True Then
+                For Each Lstitem As ListViewItem In lvwJobs.Items
+                    Lstitem.Selected = True
+                Next
+            End If
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
@@ -96,7 +103,7 @@ Public Class frmRptManSerialLotOutOfSeqSetup
         If optAll.Checked = True Then
             ' The Select All click runs before the button is disabled, because PerformClick has no
             ' effect on a disabled button.
-            cmdSelectAll.PerformClick()
+            If lvwJobs.SelectedItems.Count <> lvwJobs.Items.Count Then cmdSelectAll.PerformClick()
             lvwJobs.Enabled = False
             cmdSelectAll.Enabled = False
         Else
@@ -113,6 +120,10 @@ Public Class frmRptManSerialLotOutOfSeqSetup
 
 #Region " Textbox Events "
     Private Sub txtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearch.TextChanged
+        RefreshForm()
+    End Sub
+
+    Private Sub dtpDates_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpStart.ValueChanged, dtpFinish.ValueChanged
         RefreshForm()
     End Sub
 
