@@ -159,7 +159,7 @@ Public Class frmRptPendingPOApprovalsSetup
 
         Else
             lvwNames.Enabled = False
-            OK_Button.Enabled = True
+            GoodToGo()
         End If
 
 
