@@ -414,6 +414,7 @@ Partial Public Class frmSales
             ' Redraw was turned off before the grid was filled. It is turned back on here whether
             ' loading succeeded or failed.
             flxSales.Redraw = True
+            blnLoadingInv = False
 
         End Try
 
