@@ -146,7 +146,7 @@ Public Class frmSalesDimensions
                     flxSalesDimensions(odim.LineNo, odim.ColNo) = odim.Value
                 Next
 
-                flxSalesDimensions.Cols(flxSalesDimensions.Cols.Count - 1).Caption = "Sell Qty"
+                flxSalesDimensions.Cols(flxSalesDimensions.Cols.Count - 1).Caption = If(blnAccountsPayable, "Buy Qty", "Sell Qty")
                 flxSalesDimensions.Cols(flxSalesDimensions.Cols.Count - 1).AllowEditing = False
                 flxSalesDimensions.Cols(flxSalesDimensions.Cols.Count - 1).Visible = True
                 flxSalesDimensions.Cols(flxSalesDimensions.Cols.Count - 1).DataType = GetType(System.Decimal)
@@ -328,10 +328,12 @@ Public Class frmSalesDimensions
                     End If
                 Next
             Next
-        Catch
-            ' Any failure while building the text leaves the string empty, yet the dialog still
-            ' closes with OK.
+        Catch ex As Exception
+            ' Any failure while building the text leaves the string empty and keeps the dialog
+            ' open.
             strDimensions = ""
+            ErrorDialog.Show(ex, Me, False)
+            Return
         End Try
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
