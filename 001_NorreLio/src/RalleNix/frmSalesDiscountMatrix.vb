@@ -4,6 +4,8 @@ Imports C1.Win.C1FlexGrid
 Namespace NorreLio.PalladiumEnterprise
 Public Class frmSalesDiscountMatrix
 
+    Private mSaved As Boolean = False
+
     Private Sub frmSalesDiscountMatrix_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         LoadTheForm()
@@ -155,6 +157,7 @@ Public Class frmSalesDiscountMatrix
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.SaveSettings()
+        If Not mSaved Then Exit Sub
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
@@ -167,6 +170,7 @@ Public Class frmSalesDiscountMatrix
     Private Sub SaveSettings()
 
         Me.Cursor = Cursors.WaitCursor
+        mSaved = False
         Dim sdbTran As SqlTransaction = Nothing
 
         Try
@@ -176,14 +180,16 @@ Public Class frmSalesDiscountMatrix
             sdbTran = cn.BeginTransaction
 
             For intRowCount = 1 To Me.flxDiscountMatrix.Rows.Count - 1
-                For intColCount = 1 To Me.flxDiscountMatrix.Cols.Count - 1
+                For intColCount = 1 To Me.flxDiscountMatrix.Cols.Count - 2
                     ' The hidden ID flag marks a whole row as edited, so every cell of that row is
                     ' written; the decDiscount <> test skips cells whose value did not change.
                     If CBool(Me.flxDiscountMatrix(intRowCount, "ID")) Then
-                        ' This only updates pairs that already have a row in tblDiscountMatrix;
-                        ' nothing is inserted here.
-                        Dim sdbcmd As New SqlCommand("UPDATE tblDiscountMatrix SET decDiscount = @SQdecDiscount " &
-                                "WHERE strCustCategory = @SQstrCustCategory AND strInvCategory = @SQstrInvCategory AND decDiscount <> @SQdecDiscount", cn, sdbTran)
+                        ' Pairs that already have a row in tblDiscountMatrix are updated;
+                        ' pairs with no row are inserted.
+                        Dim sdbcmd As New SqlCommand("IF EXISTS (SELECT 1 FROM tblDiscountMatrix WHERE strCustCategory = @SQstrCustCategory AND strInvCategory = @SQstrInvCategory) " &
+                                "UPDATE tblDiscountMatrix SET decDiscount = @SQdecDiscount " &
+                                "WHERE strCustCategory = @SQstrCustCategory AND strInvCategory = @SQstrInvCategory AND decDiscount <> @SQdecDiscount " &
+                                "ELSE INSERT INTO tblDiscountMatrix (strCustCategory, strInvCategory, decDiscount) VALUES (@SQstrCustCategory, @SQstrInvCategory, @SQdecDiscount)", cn, sdbTran)
 
                         sdbcmd.Parameters.AddWithValue("@SQstrCustCategory", CStr(Me.flxDiscountMatrix(0, intColCount)))
                         sdbcmd.Parameters.AddWithValue("@SQstrInvCategory", CStr(Me.flxDiscountMatrix(intRowCount, 0)))
@@ -194,6 +200,7 @@ Public Class frmSalesDiscountMatrix
                 Next
             Next
             sdbTran.Commit()
+            mSaved = True
 
         Catch ex As Exception
             Try
