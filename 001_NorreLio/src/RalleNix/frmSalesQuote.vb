@@ -899,7 +899,8 @@ Partial Public Class frmSalesQuote
                                 ' The form-level value now holds the entered cost, so the entered
                                 ' cost matches it.
                                 decVendorPrice = flxSales(Row, 6)
-                            Catch
+                            Catch ex As Exception
+                                mSystemVariables.ErrorDialog.Show(ex, Me, False)
                             Finally
                                 Try
                                     If cn.State Then cn.Close()
@@ -1337,6 +1338,7 @@ Partial Public Class frmSalesQuote
                     End If
 
                     oAuthorizeTracking.Add(oAuth)
+                    dlgAuth.Dispose()
 
                 End If
 
