@@ -653,10 +653,10 @@ Public Class frmSplitPayments
     End Sub
 
     Private Sub TenderTypeObject_GotFocus(sender As Object, e As EventArgs)
-        Dim tempTenderType = New ctrlTenderType(_blnTouchscreen)
+        Dim tempTenderType = CType(sender, ctrlTenderType)
         If Not IsNothing(SelectedTenderType) Then
             SelectedTenderType.MethodAccount = tempTenderType.MethodAccount
-            SelectedTenderType.Name = tempTenderType.Name
+            SelectedTenderType.Name = tempTenderType.MethodName
         End If
     End Sub
 
@@ -700,19 +700,18 @@ Public Class frmSplitPayments
 
 
             ' Balance is in home currency, and each currency box shows it in its own currency.
-            ' Example: 1,850.00 at ExchangeValue 18.5 shows 100.00. An ExchangeValue of 0 throws
-            ' in this division; the empty Catch swallows it, and the change and OK updates below
-            ' are skipped.
+            ' Example: 1,850.00 at ExchangeValue 18.5 shows 100.00. A box whose ExchangeValue is
+            ' 0 is left as it is.
             If balance > 0 Then
                 For Each ctrlTend As ctrlTenderTypeCurrency In flpTenderCurrency.Controls
-                    ctrlTend.TotalDueText = ctrlTend.CurrencyCode + " " + (balance / ctrlTend.ExchangeValue).ToString("#,##0.00")
+                    If ctrlTend.ExchangeValue <> 0 Then ctrlTend.TotalDueText = ctrlTend.CurrencyCode + " " + (balance / ctrlTend.ExchangeValue).ToString("#,##0.00")
                 Next
             Else
                 ' When overpaid, every currency box shows 0.00 due and the excess appears as
                 ' change.
                 balance = 0
                 For Each ctrlTend As ctrlTenderTypeCurrency In flpTenderCurrency.Controls
-                    ctrlTend.TotalDueText = ctrlTend.CurrencyCode + " " + (balance / ctrlTend.ExchangeValue).ToString("#,##0.00")
+                    If ctrlTend.ExchangeValue <> 0 Then ctrlTend.TotalDueText = ctrlTend.CurrencyCode + " " + (balance / ctrlTend.ExchangeValue).ToString("#,##0.00")
                 Next
             End If
 
@@ -724,9 +723,9 @@ Public Class frmSplitPayments
             ' This line has the final word on change visibility. It overrides the lay-by setting
             ' above, which also counted AdvancePaymentValue.
             pnlChangeNew.Visible = decTotalValue > decOrderValue
-            ' Only tendered amounts count here, and equality is enough. AdvancePaymentValue is not
-            ' added.
-            OK_Button.Enabled = decTotalValue >= decOrderValue
+            ' Equality is enough. As above, lay-by adds AdvancePaymentValue unless converting to
+            ' an invoice.
+            OK_Button.Enabled = If(_isLayBy AndAlso Not IsSOAndLBtoInvoice, AdvancePaymentValue + decTotalValue, decTotalValue) >= decOrderValue
         Catch ex As Exception
         End Try
     End Sub
@@ -749,7 +748,7 @@ Public Class frmSplitPayments
             ' Only the first type named CASH counts, in any letter case. Foreign cash is converted
             ' to home currency.
             If cntrlTenderType.MethodName.ToUpper = "CASH" Then
-                _cashAmount += If(cntrlTenderType.IsForeign, cntrlTenderType.MethodAmount * cntrlTenderType.ExchangeValue, cntrlTenderType.MethodAmount)
+                _cashAmount = If(cntrlTenderType.IsForeign, cntrlTenderType.MethodAmount * cntrlTenderType.ExchangeValue, cntrlTenderType.MethodAmount)
                 Exit For
             End If
         Next cntrlBase
@@ -827,11 +826,12 @@ Public Class frmSplitPayments
             Next cntrlBase
         Catch ex As Exception
             mSystemVariables.ErrorDialog.ShowDialog(ex, Me, False)
+            Exit Sub
         Finally
             IsLoading = False
         End Try
 
-        ' This is also reached after the Catch above has shown an error.
+        ' Reached only when no error was raised above.
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
     End Sub
@@ -886,6 +886,7 @@ Public Class frmSplitPayments
         If newOrderValue > 0 And _allocatedValue <> 0 Then
             If (methodThatGotFocus.MethodAmount = 0 And _allocatedValue < newOrderValue) Then
                 If _isLayBy Then
+                    _balanceDue = newOrderValue - If(IsSOAndLBtoInvoice, 0D, AdvancePaymentValue)
                     If _balanceDue - _allocatedValue > 0 Then
                         methodThatGotFocus.MethodAmount = _balanceDue - _allocatedValue
                     End If
@@ -946,6 +947,7 @@ Public Class frmSplitPayments
             If _isLayBy Then
                 ' The key toggles. An empty type is filled with what remains, and a filled one is
                 ' cleared.
+                _balanceDue = newOrderValue - If(IsSOAndLBtoInvoice, 0D, AdvancePaymentValue)
                 methodUsingShortcutKey.MethodAmount = If(methodUsingShortcutKey.MethodAmount = 0, _balanceDue - decAmount, 0)
                 If methodUsingShortcutKey.MethodAmount <> 0 Then
                     If methodUsingShortcutKey.IsForeign Then
@@ -968,7 +970,7 @@ Public Class frmSplitPayments
 
             If Not IsNothing(SelectedTenderType) Then
                 SelectedTenderType.MethodAccount = methodUsingShortcutKey.MethodAccount
-                SelectedTenderType.Name = methodUsingShortcutKey.Name
+                SelectedTenderType.Name = methodUsingShortcutKey.MethodName
             End If
         End If
 
@@ -978,6 +980,11 @@ Public Class frmSplitPayments
         ' Focus moves to the first tender type. Its MethodGotFocus returns early without filling
         ' it.
         If pnlTenderTypes.Controls.Count > 0 Then pnlTenderTypes.Controls.Item(0).Focus()
+        If cashGuardHelper IsNot Nothing Then
+            RemoveHandler cashGuardHelper.EventIntegrationStatusCall, AddressOf CashGuard_EventIntegrationStatusCall
+            RemoveHandler cashGuardHelper.EventIntegrationErrorCall, AddressOf CashGuard_EventIntegrationErrorCall
+            RemoveHandler cashGuardHelper.EventIntegrationLevelWarningCall, AddressOf CashGuard_EventIntegrationLevelWarningCall
+        End If
     End Sub
 
     Public Sub New(Optional ByVal Touchscreen As Boolean = False)
