@@ -28,7 +28,7 @@ Partial Public Class frmDataTransfer
             ' The time of day from the picker is dropped, so only rows dated before midnight at
             ' the start of the chosen day are counted. The one parameter serves all three queries,
             ' and only CommandText changes.
-            cmdCommand.Parameters.AddWithValue("@MinDate", dtStartDate.ToString("yyyy-MM-dd 00:00:00"))
+            cmdCommand.Parameters.AddWithValue("@MinDate", dtStartDate.Date)
 
             ' Index 0 is History Header (chkTransfer03), 1 is History Lines (chkTransfer04) and 2
             ' is Open Items (chkTransfer21). Both Select Case blocks below must keep this mapping.
@@ -245,6 +245,7 @@ Partial Public Class frmDataTransfer
 
         Catch Ex As Exception
             ' Exit Sub still runs the Finally block, but it skips the connection test below.
+            MessageBox.Show(Ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         Finally
             Try
@@ -569,8 +570,9 @@ Partial Public Class frmDataTransfer
             End If
 
         Catch Ex As System.Exception
-            ' A failure returns False, the same result as all tables being empty. Labels already
-            ' updated keep their new text.
+            ' A failure shows the error and returns False. Labels already updated keep their new
+            ' text.
+            MessageBox.Show(Ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         Finally
             Try
