@@ -287,7 +287,7 @@ Partial Public Class frmDataTransfer
                            & "CurrAmt, Description, TransactionID, AutoNumber " _
                            & "FROM LedgerTransactions " _
                            & "WHERE " & _
-                           "AutoNumber > " & lngAutoNo
+                           "AutoNumber > " & lngAutoNo & " ORDER BY AutoNumber"
 
             Case 122
                 strSQLText = "SELECT DC, CSCode, MatchRef, BatchID, PPeriod, " _
@@ -338,8 +338,8 @@ Partial Public Class frmDataTransfer
         ' selected, skips every branch, leaves the label unchanged and returns Nothing.
         Select Case cboConnectionTypes.SelectedIndex
             Case 0
+                Dim cn As OleDb.OleDbConnection = Nothing
                 Try
-                    Dim cn As OleDb.OleDbConnection = Nothing
 
                     ' Open Connection To Pervasive OLEDB Data Source
                     cn = New OleDb.OleDbConnection("Provider=PervasiveOLEDB;Persist Security Info=False;" _
@@ -382,11 +382,13 @@ Partial Public Class frmDataTransfer
 
                     ' Reached only in test mode, because the other path has already rethrown.
                     Return Nothing
+                Finally
+                    If cn IsNot Nothing Then cn.Dispose()
                 End Try
 
             Case 1
+                Dim cn As Odbc.OdbcConnection = Nothing
                 Try
-                    Dim cn As Odbc.OdbcConnection
                     ' Here cboDataSource holds an ODBC DSN name, whereas the OLE DB branch uses it
                     ' as the Data Source.
                     cn = New Odbc.OdbcConnection("DSN=" & cboDataSource.Text & ";UID=" _
@@ -419,11 +421,13 @@ Partial Public Class frmDataTransfer
                     End If
 
                     Return Nothing
+                Finally
+                    If cn IsNot Nothing Then cn.Dispose()
                 End Try
 
             Case 2
+                Dim adoPervRs As New ADODB.Recordset
                 Try
-                    Dim adoPervRs As New ADODB.Recordset
 
                     adoPervRs.CursorLocation = ADODB.CursorLocationEnum.adUseServer
                     ' Only the provider and Data Source are passed here. The user and password
@@ -459,6 +463,8 @@ Partial Public Class frmDataTransfer
                     End If
 
                     Return Nothing
+                Finally
+                    If adoPervRs IsNot Nothing AndAlso adoPervRs.State <> ADODB.ObjectStateEnum.adStateClosed Then adoPervRs.Close()
                 End Try
         End Select
 
@@ -566,8 +572,8 @@ Partial Public Class frmDataTransfer
 
     ''' <summary>
     ''' Deletes every staging table, tblUtilitySetupConnection included, so a connection saved
-    ''' before this call is lost. Save the connection again afterwards. Errors are swallowed, so the
-    ''' caller cannot tell whether the tables were cleared.
+    ''' before this call is lost. Save the connection again afterwards. Errors are shown to the
+    ''' user.
     ''' </summary>
     Private Sub ClearUtilityTables()
         ' Clear Out Old Integration Tables If Set Up Or New Set Up - Required For New Data Table Schema Set Up
@@ -624,8 +630,8 @@ Partial Public Class frmDataTransfer
             com.CommandText = strSQLCom
             com.ExecuteNonQuery()
 
-        Catch
-            ' Do Nothing
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Try
                 ' A failure to close is ignored so that it cannot replace the original outcome.
@@ -669,10 +675,9 @@ Partial Public Class frmDataTransfer
 
     Private Function ParseScriptToCommands(ByVal Script As String) As String()
         ' GO is a client batch separator, not T-SQL, so the script is split on it and each batch
-        ' is sent on its own. The pattern is not anchored to the start of a line, so "go" at the
-        ' end of any line counts, even as the tail of a longer word. A GO followed by trailing
-        ' spaces or a bare LF is not a separator, and that text goes to the server unsplit.
-        Return Regex.Split(Script, "GO\r\n", RegexOptions.IgnoreCase)
+        ' is sent on its own. Only a line holding GO alone, with optional spaces or tabs around
+        ' it, counts as a separator, ending in CRLF, LF or the end of the script.
+        Return Regex.Split(Script, "^[ \t]*GO[ \t]*(?:\r?\n|$)", RegexOptions.IgnoreCase Or RegexOptions.Multiline)
     End Function
 
     'NOTE: The following procedure is required by the Windows Form Designer

@@ -11,11 +11,13 @@ namespace ADODB
     public enum CursorLocationEnum { adUseNone = 1, adUseServer = 2, adUseClient = 3 }
     public enum CursorTypeEnum { adOpenUnspecified = -1, adOpenForwardOnly = 0, adOpenKeyset = 1, adOpenDynamic = 2, adOpenStatic = 3 }
     public enum LockTypeEnum { adLockUnspecified = -1, adLockReadOnly = 1, adLockPessimistic = 2, adLockOptimistic = 3, adLockBatchOptimistic = 4 }
+    public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
 
     public class Recordset
     {
         public CursorLocationEnum CursorLocation { get; set; } = CursorLocationEnum.adUseServer;
         internal DataTable Rows { get; private set; }
+        public ObjectStateEnum State => Rows == null ? ObjectStateEnum.adStateClosed : ObjectStateEnum.adStateOpen;
 
         public void Open(object Source, object ActiveConnection, CursorTypeEnum CursorType = CursorTypeEnum.adOpenUnspecified,
             LockTypeEnum LockType = LockTypeEnum.adLockUnspecified, int Options = -1)
@@ -36,5 +38,10 @@ namespace ADODB
             }
         }
 
+        public void Close()
+        {
+            if (Rows == null) throw new COMException("Operation is not allowed when the object is closed.");
+            Rows = null;
+        }
     }
 }
