@@ -686,7 +686,7 @@ Partial Class frmDataTransfer
         'nudPort
         '
         Me.nudPort.Location = New System.Drawing.Point(144, 78)
-        Me.nudPort.Maximum = New Decimal(New Integer() {65555, 0, 0, 0})
+        Me.nudPort.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.nudPort.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.nudPort.Name = "nudPort"
         Me.nudPort.Size = New System.Drawing.Size(90, 22)
