@@ -130,7 +130,8 @@ Partial Public Class frmDataTransfer
             cn = New SqlClient.SqlConnection(Path)
             optPastelPartner.Checked = True
             LoadWizardSetupConnection()
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -208,7 +209,8 @@ Partial Public Class frmDataTransfer
             End If
             ' The connection settings are saved only if the import returns without an exception.
             SaveWizardSetupConnection()
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             OK_Button.Enabled = True
         End Try
@@ -345,7 +347,7 @@ Partial Public Class frmDataTransfer
                 Finally
                     ' The connection is closed whether the test passed or failed, so it is never
                     ' left open after the test.
-                    cnEvo.Close()
+                    If cnEvo IsNot Nothing Then cnEvo.Close()
                 End Try
             Else
 
@@ -374,7 +376,11 @@ Partial Public Class frmDataTransfer
                 End If
             End If
 
-        Catch
+        Catch ex As Exception
+            lblSetupConMsg.Text = "Connection Unsuccessful!"
+            lblSetupConMsg.ForeColor = Drawing.Color.Red
+            gbxDTS.Enabled = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
