@@ -4,12 +4,12 @@ Public Class EntContractInvoiceReport
     Private Sub Detail1_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detail1.Format
         If Me.Fields("bitIsForeign").Value = False Then
             LineTaxAmount.Value = Me.Fields("decLineTaxAmt").Value
+            LineDiscount.Value = Me.Fields("decLineDiscAmt").Value
         Else
             LineDiscount.Value = Me.Fields("decLineDiscAmtF").Value
         End If
 
         strUnitPrice.Value = Me.Fields("decPrice").Value
-        LineDiscount.Value = Me.Fields("decLineDiscAmt").Value
         LineTotal.Value = Me.Fields("decLineTot").Value
 
         Dim strType As String
