@@ -330,7 +330,7 @@ Partial Public Class arETIMSVendorPurch
         '
         Me.SumofTotalCost2.Border.BottomStyle = GrapeCity.ActiveReports.BorderLineStyle.[Double]
         Me.SumofTotalCost2.CanGrow = False
-        Me.SumofTotalCost2.DataField = "totAmt1"
+        Me.SumofTotalCost2.DataField = "totAmt"
         Me.SumofTotalCost2.DistinctField = ""
         Me.SumofTotalCost2.Height = 0.1809444!
         Me.SumofTotalCost2.Left = 10.607!
@@ -660,7 +660,7 @@ Partial Public Class arETIMSVendorPurch
         Me.SumofTotalCost1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: right"
         Me.SumofTotalCost1.SummaryGroup = "GroupHeaderSection1"
         Me.SumofTotalCost1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
-        Me.SumofTotalCost1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageCount
+        Me.SumofTotalCost1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.SumofTotalCost1.Text = "Sum TotalAmount"
         Me.SumofTotalCost1.Top = 0.061!
         Me.SumofTotalCost1.Width = 0.8127499!
