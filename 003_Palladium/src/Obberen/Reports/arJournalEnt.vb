@@ -18,12 +18,12 @@ Partial Public Class arJournalEnt
                 Else
                     ' The link text is Source, Module, EntryType and Journal joined by commas in
                     ' that order, so whatever reads the link must split it in the same order.
-                    Debits1.HyperLink = Fields("Source").Value + "," + Fields("Module").Value + "," + Fields("EntryType").Value + "," + Fields("Journal").Value.ToString
+                    Debits1.HyperLink = Fields("Source").Value & "," & Fields("Module").Value & "," & Fields("EntryType").Value & "," & Fields("Journal").Value.ToString
                 End If
             ElseIf Fields("EntryType").Value = 0 And Fields("Module").Value = 0 And CType(Fields("Source").Value, String).Contains("JE-") Then
                 ' A zero EntryType links only when Module is also 0 and Source contains "JE-";
                 ' every other zero-type row stays unlinked.
-                Debits1.HyperLink = Fields("Source").Value + "," + Fields("Module").Value + "," + Fields("EntryType").Value + "," + Fields("Journal").Value.ToString
+                Debits1.HyperLink = Fields("Source").Value & "," & Fields("Module").Value & "," & Fields("EntryType").Value & "," & Fields("Journal").Value.ToString
             Else
                 Debits1.HyperLink = Nothing
             End If
@@ -38,10 +38,10 @@ Partial Public Class arJournalEnt
                 If Fields("EntryType").Value = 6 And Credits1.Value = 0 And Fields("Source").Value = "Bank Transfer" Then
                     Credits1.HyperLink = Nothing
                 Else
-                    Credits1.HyperLink = Fields("Source").Value + "," + Fields("Module").Value + "," + Fields("EntryType").Value + "," + Fields("Journal").Value.ToString
+                    Credits1.HyperLink = Fields("Source").Value & "," & Fields("Module").Value & "," & Fields("EntryType").Value & "," & Fields("Journal").Value.ToString
                 End If
             ElseIf Fields("EntryType").Value = 0 And Fields("Module").Value = 0 And CType(Fields("Source").Value, String).Contains("JE-") Then
-                Credits1.HyperLink = Fields("Source").Value + "," + Fields("Module").Value + "," + Fields("EntryType").Value + "," + Fields("Journal").Value.ToString
+                Credits1.HyperLink = Fields("Source").Value & "," & Fields("Module").Value & "," & Fields("EntryType").Value & "," & Fields("Journal").Value.ToString
             Else
                 Credits1.HyperLink = Nothing
             End If
