@@ -46,6 +46,7 @@ Public Class arOrigInv
 
         ' This call is required by the ActiveReports Designer.
         InitializeComponent()
+        Me.Document.Printer.Landscape = True
         If parentform IsNot Nothing Then
             Me.ParentFormName = parentform
         End If
@@ -196,6 +197,7 @@ Public Class arOrigInv
                     End If
                     If Me.Fields.Item("Price").Value <> Item1.Price Then
                         Me.Price1.BackColor = System.Drawing.Color.Yellow
+                        OK = True
                     Else
                         If OK = False Then
                             Me.Price1.BackColor = Color.Transparent
@@ -203,6 +205,7 @@ Public Class arOrigInv
                     End If
                     If Me.Fields.Item("DiscountAmount").Value <> Item1.DiscountAmount Then
                         Me.Discount1.BackColor = System.Drawing.Color.Yellow
+                        OK = True
                     Else
                         If OK = False Then
                             Me.Discount1.BackColor = Color.Transparent
@@ -210,6 +213,7 @@ Public Class arOrigInv
                     End If
                     If Me.Fields.Item("TaxAmount").Value <> Item1.TaxAmount Then
                         Me.TaxAmount1.BackColor = System.Drawing.Color.Yellow
+                        OK = True
                     Else
                         If OK = False Then
                             Me.TaxAmount1.BackColor = Color.Transparent
@@ -217,6 +221,7 @@ Public Class arOrigInv
                     End If
                     If Me.Fields.Item("LineTotal").Value <> Item1.LineTotal Then
                         Me.LineTotal1.BackColor = System.Drawing.Color.Yellow
+                        OK = True
                     Else
                         If OK = False Then
                             Me.LineTotal1.BackColor = Color.Transparent
