@@ -89,6 +89,7 @@ Partial Public Class arAssetDepreciationOnDate
         cmd1 = New SqlCommand("SELECT strDepreciationMethod1, strDepreciationMethod2, strDepreciationMethod3, strDepreciationMethod4, strDepreciationMethod5 FROM tblCoOptsN", sqlConn)
         sdap2 = New SqlDataAdapter(cmd1)
         sdap2.Fill(fds.tblCoOptsN)
+        sqlConn.Dispose()
 
         ' Each group header builds a new subreport holding only this type's rows, replacing the
         ' one set in ReportStart.
