@@ -23,6 +23,7 @@ Public Class FontResize
 
                 ' The font shrinks by 2 only when the result stays at least 7pt. For example, 9
                 ' becomes 7, but 8.25 would give 6.25, so it uses the default below.
+                Dim is_new_control As Boolean = Not exists_control.Contains(oneControl.Name)
                 If exists_control.Contains(oneControl.Name) = False And oneControl.Font.Size - 2 >= 7.0F Then
                     ' reduce the font size by 2
                     Dim newfont As New Font(oneControl.Font.FontFamily, oneControl.Font.Size - 2, oneControl.Font.Style)
@@ -44,7 +45,7 @@ Public Class FontResize
                     exists_control.Add(oneControl.Name)
                 End If
 
-                If TypeOf oneControl Is TabControl Then
+                If TypeOf oneControl Is TabControl AndAlso is_new_control Then
                     Dim tab As TabControl = CType(oneControl, TabControl)
                     tab.Padding = New Point(tab.Padding.X - 2, tab.Padding.Y)
                 ElseIf TypeOf oneControl Is DateTimePicker Then
