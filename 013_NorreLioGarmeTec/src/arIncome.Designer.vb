@@ -516,8 +516,10 @@ Public Class arIncome
         If Fields("GroupSeq").Value = 1 Then
             GroupTypeDesc1.Text = "COST OF SALES"
         ElseIf Fields("GroupSeq").Value = 2 Then
-            GroupTypeDesc1.Text = "INTEREST"
+            GroupTypeDesc1.Text = "EXPENSE"
         ElseIf Fields("GroupSeq").Value = 3 Then
+            GroupTypeDesc1.Text = "INTEREST"
+        ElseIf Fields("GroupSeq").Value = 4 Then
             GroupTypeDesc1.Text = "TAX"
         ElseIf Fields("Type").Value = 1 Then
             GroupTypeDesc1.Text = "ASSETS"
