@@ -19,7 +19,7 @@ Public Class clExportReports
     End Function
 
     ''' <summary>
-    ''' Any failure is swallowed, so callers get no signal. If it happens after the move, the report
+    ''' Any failure is passed on to the caller. If it happens after the move, the report
     ''' exists only under the " Tmp" name and no longer at strFilePath.
     ''' </summary>
     Friend Shared Sub EncryptPDF(ByVal strFilePath As String)
@@ -68,6 +68,7 @@ Public Class clExportReports
             End If
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -82,7 +83,7 @@ Public Class clExportReports
         lstFilePaths = New List(Of String)
 
         'Get the folder
-        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) + "_" + String.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".doc")
+        Dim strFilePath As String = Path.Combine(GetDirectoryPath(), ReplaceUnwantedCharaters(strFileName) + "_" + String.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".doc")
 
         If blnEmail Then
             ' When emailing, the shared field refers to the caller's list itself, which may be
@@ -100,7 +101,7 @@ Public Class clExportReports
             xe.Export(report, strFilePath)
 
         Catch ex As Exception
-
+            Throw
         End Try
 
         ' The subject falls back to the unsanitized name, while the file name uses the sanitized
