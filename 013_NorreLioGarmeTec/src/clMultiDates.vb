@@ -20,6 +20,7 @@ Friend Class clMultiDates
         Try
             If cn.State <> ConnectionState.Open Then cn.Open()
             Dim boolFirst As Boolean = True
+            Dim boolFirstHist As Boolean = True
 
             Dim SqlAccoutLegends As String = ""
             Dim strSelectCompany As String = ""
@@ -96,7 +97,7 @@ Friend Class clMultiDates
                     End If
                 End Using
 
-                ' The range is overwritten per company, so it holds the last company read while
+                ' The range is widened per company, so it spans every company read while
                 ' the flag was still True. With no journal rows, both ends fall back to the
                 ' server's current date.
                 If HistoricalExists = True Then
@@ -106,8 +107,9 @@ Friend Class clMultiDates
                         If dr.HasRows Then
                             dr.Read()
 
-                            MinJourDateHist = CDate(dr(0))
-                            MaxJourDateHist = CDate(dr(1))
+                            If boolFirstHist OrElse CDate(dr(0)) < MinJourDateHist Then MinJourDateHist = CDate(dr(0))
+                            If boolFirstHist OrElse CDate(dr(1)) > MaxJourDateHist Then MaxJourDateHist = CDate(dr(1))
+                            boolFirstHist = False
                         End If
 
                         dr.Close()
