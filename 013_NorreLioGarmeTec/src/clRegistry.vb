@@ -157,7 +157,9 @@ Public Class clRegistry
             ' OpenSubKey returns Nothing when the key is absent. GetValue then throws, and reading
             ' creates the key with an empty value as a side effect.
             rk = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(cstrRegistryKeyName)
-            Return CStr(rk.GetValue(KeyName, ""))
+            Dim objValue As Object = rk.GetValue(KeyName, "")
+            rk.Close()
+            Return CStr(objValue)
         Catch
             Try
                 rk = CreateNewRegKeyUSER(cstrRegistryKeyName)
