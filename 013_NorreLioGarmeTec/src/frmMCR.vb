@@ -97,7 +97,7 @@ Public Class frmMCR
                 ' Server and local clocks are compared by calendar day only. Any difference aborts
                 ' this attempt, and the sign-in dialog is shown again.
                 Dim dtD As Date = CDate(New SqlCommand("SELECT GETDATE()", cn).ExecuteScalar)
-                If DateDiff(DateInterval.Day, dtD, Date.Today) <> 0 Then
+                If DateDiff(DateInterval.Day, dtD.Date, Date.Today) <> 0 Then
                     Throw New Exception("Your System Clock does not Match the Server Clock." & ControlChars.NewLine & ControlChars.NewLine & "Your Clock: " & Now & ControlChars.NewLine & "Server Clock: " & dtD)
                 End If
 
@@ -106,6 +106,7 @@ Public Class frmMCR
 
                 Dim cmd As New SqlCommand("SELECT sys.databases.name from sys.databases", cn)
 
+                lvwCompanies.Items.Clear()
                 Using rdr As SqlDataReader = cmd.ExecuteReader
 
                     Do While rdr.Read
@@ -127,9 +128,9 @@ Public Class frmMCR
                 For Each idName As ListViewItem In lvwCompanies.Items
                     frmP.lblStatus.Text = "Checking Company: " & idName.Text
                     Application.DoEvents()
-                    ' The prefix is added back to reach the company's database.
-                    cn.ChangeDatabase("paldb" & idName.Text)
                     Try
+                        ' The prefix is added back to reach the company's database.
+                        cn.ChangeDatabase("paldb" & idName.Text)
                         Dim nwcmd As New SqlCommand("SELECT * FROM tblVersion", cn)
                         Using rdr As SqlDataReader = nwcmd.ExecuteReader
 
