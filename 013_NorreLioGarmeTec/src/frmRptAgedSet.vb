@@ -16,7 +16,7 @@ Public Class frmRptAgedSet
             ' through Cancel.
             OK_Button.Enabled = False
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Cancel_Button.PerformClick()
+            Cancel_Button_Click(Cancel_Button, EventArgs.Empty)
         End Try
 
         'Actual Resolution
