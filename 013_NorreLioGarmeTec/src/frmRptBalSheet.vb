@@ -213,7 +213,7 @@ Public Class frmRptBalSheet
 
                     'Get the LInked Account
                     Dim LinkCE_LastYr As New SqlClient.SqlCommand("SELECT intGLNumber FROM tblAccountsLY WHERE bitLinkCEarnings = 1", cn)
-                    Dim LinkCE_LastYrClass As New SqlClient.SqlCommand("SELECT intAccClass FROM tblAccounts WHERE bitLinkCEarnings = 1", cn)
+                    Dim LinkCE_LastYrClass As New SqlClient.SqlCommand("SELECT intAccClass FROM tblAccountsLY WHERE bitLinkCEarnings = 1", cn)
 
                     Dim cmTrnsLY As New SqlCommand("SELECT ISNULL(SUM(tblJournalEntLY.decAmount),0) FROM tblJournalEntLY " & _
                                                    "INNER JOIN tblJournalLY " & _
