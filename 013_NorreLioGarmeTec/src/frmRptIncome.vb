@@ -113,6 +113,19 @@ Public Class frmRptIncome
                             drNewGLLine(3) += CDec(objRdr(3))
                         End If
                         drNewGLLine(3) += CDec(objRdr(4))
+                        If CDec(objRdr(4)) <> 0 Then
+                            Select Case CType(objRdr(5), Integer)
+                                Case 35
+                                    blnUsedDisc = True
+                                Case 42
+                                    blnUsedExp = True
+                                Case 43
+                                    blnUsedOther = True
+                                Case Else
+                                    If CType(objRdr(2), Integer) = 4 Then blnUsedRev = True
+                                    If CType(objRdr(2), Integer) = 5 Then blnUsedCOS = True
+                            End Select
+                        End If
                     Else
                         intGLCode = CInt(objRdr(0))
                         strGLDesc = CStr(objRdr(1))
