@@ -213,23 +213,23 @@ Public Class frmRptIncomeSum
                 Dim aRow As DataRow = myDataSet.tblIncome.Rows(iRow)
                 Select Case CInt(aRow(4))
                     Case 0
-                        If strTotalRev <> "" And CStr(aRow(2)) = "" Then
+                        If strTotalRev = "" And CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 1
-                        If strCOSTitle <> "" And CStr(aRow(2)) = "" Then
+                        If strCOSTitle = "" And CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 2
-                        If strTotalGP <> "" And CStr(aRow(2)) = "" Then
+                        If strTotalGP = "" And CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 3
-                        If strEmpTitle <> "" And CStr(aRow(2)) = "" Then
+                        If strEmpTitle = "" And CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 4
-                        If strDepTitle <> "" And CStr(aRow(2)) = "" Then
+                        If strDepTitle = "" And CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                 End Select
