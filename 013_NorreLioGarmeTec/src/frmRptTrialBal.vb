@@ -77,7 +77,7 @@ Public Class frmRptTrialBal
             ' string is empty, the length goes negative, Mid throws, and the Catch reopens the
             ' options.
             SQL = Mid(SQL, 1, Len(SQL) - 11)
-            SQL += " ORDER BY intAccType, intGLNumber"
+            SQL += " ORDER BY intAccType, intGLNumber, strDesc"
             Dim SQ As New SqlCommand(SQL, cn)
             ' A single parameter serves every UNION branch.
             SQ.Parameters.AddWithValue("@SQAsAtDate", OptionsForm.ucRptTrialBalSetup.dtpAsAt.EditValue)
