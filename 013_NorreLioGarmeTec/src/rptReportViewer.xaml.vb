@@ -244,7 +244,7 @@ Public Class RptReportViewer
                 Case Common.strIncomeSummary
                     Dim ctlRptIncomeSummary As ucRptIncomeSumSet = CType(objUserControl, ucRptIncomeSumSet)
                     If Not IsNothing(ctlRptIncomeSummary) Then
-                        If Not IsNothing(ctlRptIncomeSummary.aReport) Then
+                        If Not IsNothing(ctlRptIncomeSummary.aReportExport) Then
                             Call clExportReports.arSectionExportToExcel(strSubject, ctlRptIncomeSummary.aReportExport, False, Nothing, "")
                         End If
                     End If
@@ -252,7 +252,7 @@ Public Class RptReportViewer
                 Case Common.strIncomeDetail
                     Dim ctlRptIncomeDetail As ucRptIncomeDTSet = CType(objUserControl, ucRptIncomeDTSet)
                     If Not IsNothing(ctlRptIncomeDetail) Then
-                        If Not IsNothing(ctlRptIncomeDetail.aReport) Then
+                        If Not IsNothing(ctlRptIncomeDetail.aReportExport) Then
                             Call clExportReports.arSectionExportToExcel(strSubject, ctlRptIncomeDetail.aReportExport, False, Nothing, "")
                         End If
                     End If
@@ -260,7 +260,7 @@ Public Class RptReportViewer
                 Case Common.strSummaryAgeAnalysis
                     Dim ctlRptSumAgeAnalysis As ucRptAgedSet = CType(objUserControl, ucRptAgedSet)
                     If Not IsNothing(ctlRptSumAgeAnalysis) Then
-                        If Not IsNothing(ctlRptSumAgeAnalysis.aReport) Then
+                        If Not IsNothing(ctlRptSumAgeAnalysis.aReportExport) Then
                             Call clExportReports.arSectionExportToExcel(strSubject, ctlRptSumAgeAnalysis.aReportExport, False, Nothing, "")
                         End If
                     End If
