@@ -137,11 +137,9 @@ Public Class ucRptAgedSet
                 End Using
             Next
         Catch ex As Exception
-            ' The error is shown but not rethrown. The caller goes on with whatever rows were
-            ' built before the failure.
-            Dim objFrmChildError As New DXChildErrorDialog
-            objFrmChildError.Show(ex, False)
-            objFrmChildError.ShowDialog()
+            ' The error is passed to the caller, which shows it and builds no report from
+            ' the rows read before the failure.
+            Throw
         Finally
             Try
                 ' The connection is closed even after an error, and a failure to close is
@@ -326,8 +324,8 @@ Public Class ucRptAgedSet
         'set all fields to be growable 
         Dim objTextBoxCast As New GrapeCity.ActiveReports.PageReportModel.TextBox
         For i As Integer = 0 To Me.aReportExport.PageReport.Report.Body.ReportItems.Count - 1
-            If Me.aReportExport.PageReport.Report.PageHeader.ReportItems(i).[GetType]().Name = "TextBox" Then
-                objTextBoxCast = aReportExport.PageReport.Report.PageHeader.ReportItems(i)
+            If Me.aReportExport.PageReport.Report.Body.ReportItems(i).[GetType]().Name = "TextBox" Then
+                objTextBoxCast = aReportExport.PageReport.Report.Body.ReportItems(i)
                 objTextBoxCast.CanGrow = True
             End If
         Next
