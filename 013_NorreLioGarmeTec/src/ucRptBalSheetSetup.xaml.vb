@@ -177,13 +177,13 @@ Public Class ucRptBalSheetSetup
 
                     'command to get the sum of opening balances
 
-                    Dim cmdOB As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE " &
+                    Dim cmdOB As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE " &
                                                 "SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " &
                                                 "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
 
                     'command to get the sum of opening balances
 
-                    Dim cmdOBRevenue As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts WHERE " &
+                    Dim cmdOBRevenue As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts WHERE " &
                                                        "SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " &
                                                        "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
 
@@ -231,7 +231,7 @@ Public Class ucRptBalSheetSetup
                     Dim cmdAccNb As New SqlCommand("SELECT intGLNumber FROM tblAccountsLY WHERE bitLinkCEarnings = 1", cn)
 
                     'get the account class for the G/L Number for the Current Earnings Account
-                    Dim cmdAccCl As New SqlCommand("SELECT intAccClass FROM tblAccounts WHERE bitLinkCEarnings = 1", cn)
+                    Dim cmdAccCl As New SqlCommand("SELECT intAccClass FROM tblAccountsLY WHERE bitLinkCEarnings = 1", cn)
 
                     'command to get the sum of journals
 
@@ -251,11 +251,11 @@ Public Class ucRptBalSheetSetup
 
                     'command to get the sum of opening balances
 
-                    Dim cmdOB As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE " &
+                    Dim cmdOB As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE " &
                                                     "SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " &
                                                     "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
 
-                    Dim cmdOBRevenue As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY WHERE " &
+                    Dim cmdOBRevenue As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY WHERE " &
                                                    "SUBSTRING(intGLNumber, 0, @SQintLength + 1) >= @SQintGLNumberFrom AND " &
                                                    "SUBSTRING(intGLNumber, 0, @SQintLength + 1) <= @SQintGLNumberTo", cn)
 
