@@ -184,6 +184,7 @@ Public Class ucRptIncomeDTSet
             Dim aChildErrorDialog As New DXChildErrorDialog
             aChildErrorDialog.Show(ex, False)
             aChildErrorDialog.ShowDialog()
+            myDataSet.Clear()
             Return
         Finally
             Try
@@ -397,8 +398,8 @@ Public Class ucRptIncomeDTSet
         ' CanGrow lets a text box grow taller to fit its text instead of cutting it off. Items are
         ' matched by their type name "TextBox".
         For i As Integer = 0 To CType(aReportExport.PageReport.Report.Body, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems.Count - 1
-            If CType(aReportExport.PageReport.Report.PageHeader, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems.Item(i).GetType().Name = "TextBox" Then
-                CType(CType(aReportExport.PageReport.Report.PageHeader, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems.Item(i), GrapeCity.ActiveReports.PageReportModel.TextBox).CanGrow = True
+            If CType(aReportExport.PageReport.Report.Body, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems.Item(i).GetType().Name = "TextBox" Then
+                CType(CType(aReportExport.PageReport.Report.Body, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems.Item(i), GrapeCity.ActiveReports.PageReportModel.TextBox).CanGrow = True
             End If
         Next
 
