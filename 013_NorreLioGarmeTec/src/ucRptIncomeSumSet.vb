@@ -44,10 +44,12 @@ Public Class ucRptIncomeSumSet
             myDataSet = New dsIncomeSum       'Instantiate the DataSet
 
             g = ""
+            Dim companyDescs As New Dictionary(Of String, String())
             ' Each ticked item names its own database, "paldb" plus the item text, and the one
             ' connection is switched between them.
             For Each item As Windows.Forms.ListViewItem In MCRMain.lvwCompanies.CheckedItems
                 Companies.Add(item.Text)
+                g = "" : lA = "" : iA = "" : oA = "" : eA = ""
                 cn.ChangeDatabase("paldb" & item.Text)
                 ' Every row is tagged with this company name so the report can group by company.
                 Dim strName As String = CType(New SqlClient.SqlCommand("SELECT strName FROM tblCompany", cn).ExecuteScalar, String)
@@ -99,10 +101,9 @@ Public Class ucRptIncomeSumSet
                             ' Class decides the GroupCode first, and type is only used when the
                             ' class is none of 35, 42 or 43.
                             Case 35
-                                ' g, oA, eA, lA and iA are declared outside the company loop and
-                                ' never reset, so each keeps the first description found in any
-                                ' ticked company, and that one text is reused for every company's
-                                ' total row below.
+                                ' g, oA, eA, lA and iA are reset for each ticked company, so each
+                                ' keeps the first description found in that company, and is saved
+                                ' for that company's total rows below.
                                 If g = "" Then
                                     'Only capture the first γ  account code/desc 
                                     g = CType(dr.Item(0), String) & " " & CType(dr.Item(1), String)
@@ -141,6 +142,7 @@ Public Class ucRptIncomeSumSet
                     End While
                     dr.Close()
                 End Using
+                companyDescs(item.Text) = New String() {lA, iA, g, oA, eA}
             Next
 
             'Now add the totals and the Headers etc
@@ -150,6 +152,8 @@ Public Class ucRptIncomeSumSet
                 cn.ChangeDatabase("paldb" & item.Text)
                 Dim strName As String = CType(New SqlClient.SqlCommand("SELECT strName FROM tblCompany", cn).ExecuteScalar, String)
 
+                Dim descs As String() = companyDescs(item.Text)
+                lA = descs(0) : iA = descs(1) : g = descs(2) : oA = descs(3) : eA = descs(4)
                 Dim drNew As DataRow = myDataSet.tblIncome.Rows.Add()
                 drNew(0) = strName          'Company name
                 drNew(1) = 4                'Accounts
@@ -191,23 +195,23 @@ Public Class ucRptIncomeSumSet
                 Dim row As DataRow = myDataSet.tblIncome.Rows(rCount)
                 Select Case CType(row.Item(4), Integer)         'GroupCode
                     Case 0
-                        If lA <> "" And CType(row.Item(2), String) = "" Then
+                        If CType(row.Item(2), String) = "" Then
                             delRow = True
                         End If
                     Case 1
-                        If g <> "" And CType(row.Item(2), String) = "" Then
+                        If CType(row.Item(2), String) = "" Then
                             delRow = True
                         End If
                     Case 2
-                        If iA <> "" And CType(row.Item(2), String) = "" Then
+                        If CType(row.Item(2), String) = "" Then
                             delRow = True
                         End If
                     Case 3
-                        If oA <> "" And CType(row.Item(2), String) = "" Then
+                        If CType(row.Item(2), String) = "" Then
                             delRow = True
                         End If
                     Case 4
-                        If eA <> "" And CType(row.Item(2), String) = "" Then
+                        If CType(row.Item(2), String) = "" Then
                             delRow = True
                         End If
                 End Select
@@ -218,11 +222,9 @@ Public Class ucRptIncomeSumSet
             Next
 
         Catch ex As Exception
-            ' Errors are shown here and not rethrown, so OK_Button_Click goes on with whatever
-            ' rows were loaded before the failure.
-            Dim aDialog As New DXChildErrorDialog                                              'Display a error dialogue. 
-            aDialog.Show(ex, False)
-            aDialog.ShowDialog()
+            ' Errors are rethrown, so OK_Button_Click shows them and does not go on with the
+            ' rows loaded before the failure.
+            Throw
         Finally
             Try
                 ' Close is wrapped so a failure while closing can never throw out of Finally.
@@ -454,9 +456,9 @@ Public Class ucRptIncomeSumSet
         'Let the textboxes grow
         For itemNum As Integer = 0 To CType(aReportExport.PageReport.Report.Body, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems.Count - 1
 
-            If CType(aReportExport.PageReport.Report.PageHeader, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems(itemNum).GetType.Name = "TextBox" Then
+            If CType(aReportExport.PageReport.Report.Body, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems(itemNum).GetType.Name = "TextBox" Then
 
-                CType(CType(aReportExport.PageReport.Report.PageHeader, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems(itemNum), GrapeCity.ActiveReports.PageReportModel.TextBox).CanGrow = True
+                CType(CType(aReportExport.PageReport.Report.Body, GrapeCity.ActiveReports.PageReportModel.ReportComponentContainer).ReportItems(itemNum), GrapeCity.ActiveReports.PageReportModel.TextBox).CanGrow = True
 
             End If
         Next
