@@ -170,6 +170,8 @@ Public Class ucRptTrialBalSetup
             Dim fNewError As New DXChildErrorDialog
             fNewError.Show(ex, False)
             fNewError.ShowDialog()
+            ' Drop any rows read before the error so no report is built from part of the data.
+            myDataSet.Clear()
         Finally
             Try
                 ' A nonzero State means the connection is not Closed.
