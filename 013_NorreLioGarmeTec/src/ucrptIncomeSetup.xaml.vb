@@ -98,6 +98,23 @@ Partial Public Class ucRptIncomeSetup
                         End If
 
                         AccountRow(3) += CDec(myReader(4))
+
+                        If Not CDec(myReader(4)) = 0 Then
+                            Select Case CInt(myReader(5))
+                                Case 35
+                                    GCurr = True
+                                Case 42
+                                    AdminCurr = True
+                                Case 43
+                                    PCurr = True
+                                Case Else
+                                    If CInt(myReader(2)) = 4 Then
+                                        BCurr = True
+                                    ElseIf CInt(myReader(2)) = 5 Then
+                                        LCurr = True
+                                    End If
+                            End Select
+                        End If
                     Else
                         GLAccount = CStr(myReader(0))
                         AccToCheck = CStr(myReader(1))
@@ -119,8 +136,8 @@ Partial Public Class ucRptIncomeSetup
 
                         ' Column 6 is the group: class 35 gives 1, 42 gives 3 and 43 gives 4.
                         ' Continue Do skips the type test below, so these classes override the
-                        ' account type. A flag turns True only when an account's first row has
-                        ' non-zero movement; rows merged into it later never set it.
+                        ' account type. A flag turns True when any row of an account, including
+                        ' rows merged into it later, has non-zero movement.
                         Select Case CInt(myReader(5))
                             Case 35
                                 If Not GCurr And Not CDec(myReader(4)) = 0 Then
@@ -220,13 +237,9 @@ Partial Public Class ucRptIncomeSetup
             Next
 
         Catch ex As Exception
-            ' The error is shown but not rethrown. The caller goes on with whatever rows were
-            ' added, and an empty table makes it report a blank report.
-            Dim MyChildErrDialog As New DXChildErrorDialog
-
-            MyChildErrDialog.Show(ex, False)
-
-            MyChildErrDialog.ShowDialog()
+            ' The error is rethrown, so the caller shows it and does not build a report from
+            ' partial rows.
+            Throw
         Finally
             Try
                 If cn.State <> ConnectionState.Closed Then
