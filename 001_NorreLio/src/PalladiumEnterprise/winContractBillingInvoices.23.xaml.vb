@@ -295,6 +295,7 @@ Partial Public Class winContractBillingInvoices
                         Next
 
                     End If
+                    rdr.Close()
 
                     'load the last part number
                     If strPart <> "" Then
@@ -310,6 +311,7 @@ Partial Public Class winContractBillingInvoices
                     End If
 
                 Catch ex As Exception
+                    ErrorDialog.Show(ex, parentForm, False)
                     Try
                         ' The connection is closed only when building the rates fails; otherwise
                         ' it is left open.
@@ -385,7 +387,7 @@ Partial Public Class winContractBillingInvoices
         Dim dcQty As Decimal = 0
         Try
             Dim dataSource = CType(dgDocItems.ItemsSource, ObservableCollection(Of TestObject))
-            If dataSource IsNot Nothing AndAlso dataSource.Count > 1 Then
+            If dataSource IsNot Nothing AndAlso dataSource.Count > 0 Then
                 If lstPartNumbers.Count >= 1 Then
                     lstPartNumbers.Clear()
                 End If
