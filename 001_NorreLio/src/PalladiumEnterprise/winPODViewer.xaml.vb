@@ -217,7 +217,7 @@ Environment.SpecialFolder.ApplicationData) & "\\Palladium\\" & Path.GetFileName(
                         End If
 
 
-                        Doc.intSize = dlgFile.FileNames.ElementAt(i).Length
+                        Doc.intSize = myFileInfo.Length
                         Doc.strExtension = Path.GetExtension(dlgFile.FileNames.ElementAt(i))
                         Doc.dteModified = IO.File.GetLastWriteTime(System.IO.Path.GetFullPath(dlgFile.FileNames.ElementAt(i)))
                         Doc.strType = "POD"
