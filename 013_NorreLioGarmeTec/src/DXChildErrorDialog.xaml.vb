@@ -50,7 +50,8 @@ Public Class DXChildErrorDialog
         ' lines also cover the case where no event fires.
         Me.pbxError.Visibility = Windows.Visibility.Hidden
         Me.pbxWarning.Visibility = Windows.Visibility.Hidden
-        Me.btnCancel.Visibility = Windows.Visibility.Hidden
+        Me.btnCancel.Visibility = If(ShowCancelButton, Windows.Visibility.Visible, Windows.Visibility.Hidden)
+        Me.Cancel_Button.Content = "Continue"
         Me.txtErrorResolve.Visibility = Windows.Visibility.Collapsed
 
         ' This matches the XAML Height and the unchecked height, so each call starts compact with
