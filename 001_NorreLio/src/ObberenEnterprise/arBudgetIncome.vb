@@ -112,7 +112,7 @@ Partial Public Class arBudgetIncome
     ''' the group order or sort changes every figure here.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
-        If Me.Fields("GroupSeq").Value = 2 Then
+        If Me.Fields("GroupSeq").Value = 1 Then
             ' Profit subtotals build on each other in GroupSeq order. Example: revenue 1,000 less
             ' cost of sales 600 gives 400. Adding other revenue 200 and taking off expenses 150
             ' gives 450 for GroupSeq 3. Interest and then tax are taken off after that.
