@@ -1155,12 +1155,12 @@ Public Class arBudgetIncomeDept
     ''' <summary>
     ''' Each footer prints a cumulative profit line built from the running totals, not from this
     ''' group alone. For example, revenue 1,000, cost of sales 600, other revenue 50 and expense 200
-    ''' give 400 after GroupSeq 2 and 250 after GroupSeq 3. It relies on every detail row up to this
+    ''' give 400 after GroupSeq 1 and 250 after GroupSeq 3. It relies on every detail row up to this
     ''' GroupSeq having been formatted first.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
 
-        If Me.Fields("GroupSeq").Value = 2 Then
+        If Me.Fields("GroupSeq").Value = 1 Then
             Me.NetIncome1.Value = (TotalRevenueGP - TotalCostOfSales)
             Me.NetIncomeBudget1.Value = (TotalRevenueGPBudget - TotalCostOfSalesBudget)
         ElseIf Me.Fields("GroupSeq").Value = 3 Then
