@@ -236,7 +236,7 @@ Public Class arBudgetIncomeF
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
 
-        If (Fields("GroupSeq").Value = 2) Then
+        If (Fields("GroupSeq").Value = 1) Then
             NetIncome1.Value = TotalRevenueGP - TotalCostOfSales
             NetIncomeBudget1.Value = TotalBudgetRevenueGP - TotalCostOfSalesBudget
             NetMTDPY1.Value = RevenueMTDPYGP - CostOfSalesMTDPY
