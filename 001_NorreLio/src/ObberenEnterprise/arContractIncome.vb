@@ -136,7 +136,7 @@ Public Class arContractIncome
     ''' ordered by GroupSeq. Example: revenue 10,000 minus cost of sales 6,000 gives 4,000.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(sender As Object, e As EventArgs) Handles GroupFooterSection2.Format
-        If Me.Fields("GroupSeq").Value = 2 Then 'Gross Profit
+        If Me.Fields("GroupSeq").Value = 1 Then 'Gross Profit
             NetIncome1.Value = Me.TotalRevenueGP - Me.TotalCostOfSales
             NetIncomeBudget1.Value = Me.TotalRevenueGPBudget - Me.TotalCostOfSalesBudget
         ElseIf Me.Fields("GroupSeq").Value = 3 Then 'Operating Profit
