@@ -53,9 +53,9 @@ Public Class arCustAgedRGSumF
         ' This relies on the title containing the word "Summary". If the title is reworded, the
         ' ageing basis silently stops showing.
         If DueDate.Value Then
-            Text13.Text = Text13.Text.Replace("Summary", "Summary (Document Due Date)")
+            Text13.Text = Text13.Text.Replace("Summary (Document Due Date)", "Summary").Replace("Summary", "Summary (Document Due Date)")
         Else
-            Text13.Text = Text13.Text.Replace("Summary", "Summary (Document Date)")
+            Text13.Text = Text13.Text.Replace("Summary (Document Date)", "Summary").Replace("Summary", "Summary (Document Date)")
         End If
     End Sub
 
