@@ -58,10 +58,10 @@ Public Class arCustAgedRGSumFByName
         If DueDate.Value = True Then
             ' Inserts the date basis after "Summary" in the title, so the title expression must
             ' keep that word.
-            Text13.Text = Text13.Text.Replace("Summary", "Summary (Document Due Date)")
+            Text13.Text = Text13.Text.Replace("Summary (Document Due Date)", "Summary").Replace("Summary", "Summary (Document Due Date)")
 
         Else
-            Text13.Text = Text13.Text.Replace("Summary", "Summary (Document Date)")
+            Text13.Text = Text13.Text.Replace("Summary (Document Date)", "Summary").Replace("Summary", "Summary (Document Date)")
 
         End If
     End Sub
