@@ -133,7 +133,7 @@ Public Class arIncome
     ''' 4 and 270 at step 5.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
-        If Me.Fields("GroupSeq").Value = 2 Then
+        If Me.Fields("GroupSeq").Value = 1 Then
             GroupSeqTotal1.Value = TotalRevenueGP.Value - TotalCostOfSales.Value
         ElseIf Me.Fields("GroupSeq").Value = 3 Then
             GroupSeqTotal1.Value = TotalRevenueGP.Value - TotalCostOfSales.Value + _
