@@ -154,10 +154,10 @@ Partial Public Class arIncomeComp
     ''' <summary>
     ''' Subtotals are cumulative, so groups must arrive in ascending GroupSeq order for each earlier
     ''' bucket to be complete. Example: revenue 1000, cost of sales 400, other revenue 50, expense
-    ''' 300, interest 20, tax 100 gives 600 at 2, 350 at 3, 330 at 4 and 230 at 5.
+    ''' 300, interest 20, tax 100 gives 600 at 1, 350 at 3, 330 at 4 and 230 at 5.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
-        If Me.Fields("GroupSeq").Value = 2 Then
+        If Me.Fields("GroupSeq").Value = 1 Then
             GroupSeqTotal1.Value = TotalRevenueGP.Value - TotalCostOfSales.Value
             GroupSeqTotal21.Value = TotalRevenueGP2.Value - TotalCostOfSales2.Value
         ElseIf Me.Fields("GroupSeq").Value = 3 Then
