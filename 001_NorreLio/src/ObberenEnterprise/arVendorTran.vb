@@ -4,10 +4,15 @@ Imports System.Windows.Forms
 Namespace NorreLio.PalladiumEnterprise
 Public Class arVendorTran
 
+    Private mCustomerNameLeft As Single
+    Private mTotalCustomerNameLeft As Single
+
     Private Sub GroupHeaderSection1_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupHeaderSection1.Format
         'hide this header if currency Is blank
         If GroupNameCurrency1.Text = "" Then
             Me.GroupHeaderSection1.Visible = False
+        Else
+            Me.GroupHeaderSection1.Visible = True
         End If
 
     End Sub
@@ -24,6 +29,8 @@ Public Class arVendorTran
         If Me.GroupHeaderSection1.Visible = False Then
             ' Without a currency heading, the account name drops its 0.1 inch indent.
             Me.GroupNameCustomername1.left = 0.0
+        Else
+            Me.GroupNameCustomername1.Left = mCustomerNameLeft
         End If
 
 
@@ -35,11 +42,16 @@ Public Class arVendorTran
             ' get no link.
             Me.Debit1.HyperLink = CStr(Fields.Item("TransType").Value) + ";" + Fields.Item("Document").Value
             Me.Credit1.HyperLink = CStr(Fields.Item("TransType").Value) + ";" + Fields.Item("Document").Value
+        Else
+            Me.Debit1.HyperLink = Nothing
+            Me.Credit1.HyperLink = Nothing
         End If
 
     End Sub
 
     Private Sub arCustTran_ReportStart(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReportStart
+        mCustomerNameLeft = Me.GroupNameCustomername1.Left
+        mTotalCustomerNameLeft = Me.TotalCustomername1.Left
         ' Any value other than 2 prints whole numbers, e.g. 1234.56 as "1,235" instead of
         ' "1,234.56".
         If Me.DecimalPlaces.Value = 2 Then
@@ -71,6 +83,8 @@ Public Class arVendorTran
         If Me.GroupHeaderSection1.Visible = False Then
             ' Keeps the account total aligned with the account heading.
             Me.TotalCustomername1.left = 0.0
+        Else
+            Me.TotalCustomername1.Left = mTotalCustomerNameLeft
         End If
 
     End Sub
