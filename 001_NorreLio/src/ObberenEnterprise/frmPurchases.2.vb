@@ -230,6 +230,7 @@ Partial Friend Class frmPurchases
         Dim transaction As SqlClient.SqlTransaction = Nothing
         Dim strPriorityLevel As Integer
         Dim strReasonDesc As String
+        Dim blnCommitted As Boolean = False
 
         Try
             If Not cn.State = ConnectionState.Open Then
@@ -258,6 +259,7 @@ Partial Friend Class frmPurchases
             ' The rejected status, bitCleared and the tracking row are committed together. The
             ' priority and reason lookups below run after the commit and outside the transaction.
             transaction.Commit()
+            blnCommitted = True
 
             Dim cmdPriority As New SqlClient.SqlCommand("SELECT priorityLevel FROM tblApprovalsDocLimit(NOLOCK) WHERE intApproverGroupId = @SQLGroupID AND strUserName = @SQLCurrentUser", cn)
             cmdPriority.Parameters.AddWithValue("@SQLGroupID", cboApprovers.SelectedValue)
@@ -288,8 +290,10 @@ Partial Friend Class frmPurchases
             Catch
             End Try
         End Try
-        ' This runs whether or not the decline succeeded.
-        FrmPODocsAwaitingApproval.DocsView.DeleteRow(lastclicked)
+        ' This runs only when the decline committed.
+        If blnCommitted Then
+            FrmPODocsAwaitingApproval.DocsView.DeleteRow(lastclicked)
+        End If
         TempBool = False
     End Sub
 
