@@ -42,7 +42,8 @@ Public Class DXChildErrorDialog
         pbxError.Visibility = Windows.Visibility.Hidden
         pbxWarning.Visibility = Windows.Visibility.Hidden
 
-        btnCancel.Visibility = Windows.Visibility.Hidden
+        btnCancel.Visibility = If(ShowCancelButton, Windows.Visibility.Visible, Windows.Visibility.Hidden)
+        Cancel_Button.Content = "Close"
 
         ' Collapsed, not Hidden, so the Details row takes no space. This runs after the toggle
         ' reset above, so it wins over the Hidden value the unchecked handler may have just set.
