@@ -136,7 +136,7 @@ Public Class arIncomeDept
         Else
             GroupSeqTotal2.Visible = True
         End If
-        If Me.Fields("GroupSeq").Value = 2 Then
+        If Me.Fields("GroupSeq").Value = 1 Then
             ' This value comes from the totals added by detail rows formatted before this footer.
             ' For example, at GroupSeq 3 with RevenueGP 1000, CostOfSales 400, Revenue 50 and
             ' Expense 300, the line shows 350.
