@@ -419,7 +419,7 @@ Partial Public Class arOpenReqIssue
     "mode: nowrap"
         Me.txtGrpTotalAmount.SummaryGroup = "GroupHeaderSection1"
         Me.txtGrpTotalAmount.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.Group
-        Me.txtGrpTotalAmount.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.PageTotal
+        Me.txtGrpTotalAmount.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.txtGrpTotalAmount.Text = "Grp Tot Amount"
         Me.txtGrpTotalAmount.Top = 0.0!
         Me.txtGrpTotalAmount.Width = 0.9350004!
