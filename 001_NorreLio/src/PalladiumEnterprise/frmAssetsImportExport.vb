@@ -184,7 +184,7 @@ Public Class frmAssetsImportExport
                 flxImportExport.Rows(r).Height = -1
             Next
             '
-            If flxImportExport.Cols.Count = 0 Then
+            If flxImportExport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
             '
