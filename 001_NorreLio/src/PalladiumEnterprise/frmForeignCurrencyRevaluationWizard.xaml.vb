@@ -475,7 +475,8 @@ Public Class frmForeignCurrencyRevaluationWizard
 
     Private Sub insertRowItem_ItemClick(sender As Object, e As DevExpress.Xpf.Bars.ItemClickEventArgs)
         ' Only acts when the context menu was opened on a row. The new row is inserted at the
-        ' focused row's position and tagged with the checked module.
+        ' position of the row under the menu, or at the end for a row without a list index, and
+        ' tagged with the checked module.
         Dim info As DevExpress.Xpf.Grid.GridCellMenuInfo = TryCast(DirectCast(Me.tableView1.GridMenu, DevExpress.Xpf.Grid.DataControlPopupMenu).MenuInfo, DevExpress.Xpf.Grid.GridCellMenuInfo)
         If info IsNot Nothing AndAlso info.Row IsNot Nothing Then
             Dim list = DirectCast(dgForeignCurrencyRevaluation.ItemsSource, ObservableCollection(Of TestObjectRevaluation))
@@ -487,7 +488,9 @@ Public Class frmForeignCurrencyRevaluationWizard
             ElseIf chkBankAccounts.IsChecked.GetValueOrDefault Then
                 c.strModule = "GL"
             End If
-            list.Insert(tableView1.FocusedRowHandle, c)
+            Dim listIndex As Integer = dgForeignCurrencyRevaluation.GetListIndexByRowHandle(info.Row.RowHandle.Value)
+            If listIndex < 0 OrElse listIndex > list.Count Then listIndex = list.Count
+            list.Insert(listIndex, c)
             dgForeignCurrencyRevaluation.ItemsSource = list
         End If
     End Sub
