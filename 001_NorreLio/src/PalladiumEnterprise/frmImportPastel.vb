@@ -254,8 +254,8 @@ Partial Public Class frmImportPastel
 
         Select Case cboConnectionTypes.SelectedIndex
             Case 0
+                Dim cn As OleDbConnection = Nothing
                 Try
-                    Dim cn As OleDbConnection = Nothing
                     cn = New OleDbConnection("Provider=PervasiveOLEDB;Persist Security Info=False;Data Source=" & cboDataSourceName.Text & ";User ID=" & _
                                              txtUser.Text & ";Password=" & txtPassword.Text)
 
@@ -297,10 +297,13 @@ Partial Public Class frmImportPastel
                     ' Callers must check for Nothing, which every failure returns after the
                     ' message or error dialog.
                     Return Nothing
+                Finally
+                    If cn IsNot Nothing Then cn.Dispose()
                 End Try
             Case 1
+                Dim cn As OdbcConnection = Nothing
                 Try
-                    Dim cn As OdbcConnection = New OdbcConnection("DSN=" & cboDataSourceName.Text & ";UID=" & _
+                    cn = New OdbcConnection("DSN=" & cboDataSourceName.Text & ";UID=" & _
                                             txtUser.Text & ";PWD=" & txtPassword.Text)
                     Dim cmd As OdbcCommand = New OdbcCommand(strSQLStmt, cn)
                     'Open up the pervasive connection
@@ -335,11 +338,13 @@ Partial Public Class frmImportPastel
                     End If
 
                     Return Nothing
+                Finally
+                    If cn IsNot Nothing Then cn.Dispose()
                 End Try
             Case 2
+                'Create a new recordset
+                Dim objConn As New ADODB.Recordset
                 Try
-                    'Create a new recordset
-                    Dim objConn As New ADODB.Recordset
 
                     'Set the recordset properties
                     objConn.CursorLocation = ADODB.CursorLocationEnum.adUseServer
@@ -374,6 +379,8 @@ Partial Public Class frmImportPastel
                     End If
 
                     Return Nothing
+                Finally
+                    If objConn IsNot Nothing AndAlso objConn.State <> ADODB.ObjectStateEnum.adStateClosed Then objConn.Close()
                 End Try
         End Select
 
