@@ -75,7 +75,7 @@ Partial Public Class frmInvAdjustments
             '5 strLocName
             '6 strBinLocName
 
-            If flxImport.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImport.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             ' Row 0 holds the sheet's first row. Headers must match these names ignoring case and
             ' in this exact column order.
             If StrComp("strPartNumber", flxImport(0, 1), vbTextCompare) <> 0 Then Throw New ImportArgumentException("(Part Number): Import file is missing header (top row) and is therefore rejected.")
@@ -94,7 +94,7 @@ Partial Public Class frmInvAdjustments
                 flxImport.Cols.Remove(lngCol)
             Next
 
-            If flxImportSN.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImportSN.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             If StrComp("strPartNumber", flxImportSN(0, 1), vbTextCompare) <> 0 Then Throw New ImportArgumentException("(Part Number): Import file is missing header (top row) and is therefore rejected.")
             If StrComp("strSerialLotNum", flxImportSN(0, 2), vbTextCompare) <> 0 Then Throw New ImportArgumentException("(Serial / Lot Number): Import file is missing header (top row) and is therefore rejected.")
             If StrComp("decQty", flxImportSN(0, 3), vbTextCompare) <> 0 Then Throw New ImportArgumentException("(Quantity): Import file is missing header (top row) and is therefore rejected.")
