@@ -39,7 +39,7 @@ Partial Public Class frmInvAdjustments
                 flxImport.Rows(intLine).Height = -1
             Next
 
-            If flxImport.Cols.Count = 0 Then
+            If flxImport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
 
