@@ -162,7 +162,7 @@ Public Class frmInvContainerItemsImportExport
             Next
 
             'Kick excel sheets that have empty or no headers
-            If flxImportExport.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImportExport.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             ' Walk backwards so removing a column does not shift the indexes still to be checked.
             ' Columns with blank headers are dropped before the position checks.
             For i As Integer = flxImportExport.Cols.Count - 1 To 1 Step -1
