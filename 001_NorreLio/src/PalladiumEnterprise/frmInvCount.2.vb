@@ -61,7 +61,7 @@ Partial Public Class frmInvCount
                 flxImportSN.Rows(i).Height = -1
             Next
 
-            If flxImportAdj.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImportAdj.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
 
             ' Header names are compared case-insensitively (CompareMethod.Text). A missing header
             ' cell reads as an empty string and fails the check.
@@ -79,7 +79,7 @@ Partial Public Class frmInvCount
                 flxImportAdj.Cols.Remove(i)
             Next
 
-            If flxImportSN.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImportSN.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
 
             If StrComp("strLocName", CStr(flxImportSN(0, 1)), CompareMethod.Text) <> 0 Then Throw New ImportArgumentException("(Location): Import file is missing header (top row) and is therefore rejected.")
             If StrComp("strCategory", CStr(flxImportSN(0, 2)), CompareMethod.Text) <> 0 Then Throw New ImportArgumentException("(Category): Import file is missing header (top row) and is therefore rejected.")
