@@ -86,7 +86,7 @@ Partial Public Class frmInvCountNew
             Next
 
             'Check to see if there is an excel sheet is valid
-            If flxImportAdj.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank And Is therefore rejected.")
+            If flxImportAdj.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank And Is therefore rejected.")
             ' The headers must appear in exactly this order. Names are compared without regard to
             ' case.
             If StrComp("strLocName", flxImportAdj(0, 1), vbTextCompare) <> 0 Then Throw New ImportArgumentException("(Location) : Import file is missing header (top row) and is therefore rejected.")
@@ -105,7 +105,7 @@ Partial Public Class frmInvCountNew
             Next
 
             'Check to see if there is an excel sheet is valid
-            If flxImportSN.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImportSN.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             ' The Serial Lot Num sheet has a different fixed layout from the Adjustment sheet.
             ' Only the location, category, part and bin columns line up.
             If StrComp("strLocName", flxImportSN(0, 1), vbTextCompare) <> 0 Then Throw New ImportArgumentException("(Location): Import file is missing header (top row) and is therefore rejected.")
