@@ -74,7 +74,7 @@ Partial Public Class frmInvImportExport
                 Me.flxImportExport.Rows(i).Height = -1
             Next
 
-            If Me.flxImportExport.Cols.Count = 0 Then
+            If Me.flxImportExport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
 
