@@ -192,6 +192,7 @@ Public Class frmInvImportExportVend
             If Len(filePath) = 0 Then Exit Sub
 
             Me.flxImportExport.LoadExcel(filePath, C1.Win.C1FlexGrid.FileFlags.IncludeFixedCells)
+            If Me.flxImportExport.Cols.Count = 0 Then Throw New Settings.ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             Me.flxImportExport.Cols.Insert(0) 'Insert Select Col
             Me.flxImportExport.Cols.Fixed = 1 '1 fixed col
             Me.flxImportExport.Cols(0).Width = 24
@@ -262,8 +263,6 @@ Public Class frmInvImportExportVend
                     End Try
                 End Try
             End If
-
-            If Me.flxImportExport.Cols.Count = 0 Then Throw New Settings.ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
 
             ' StrComp returns 0 when the strings match, so any non-zero result rejects the file.
             ' The comparison ignores case, so "strpartnumber" matches "strPartNumber". Columns 1
