@@ -61,7 +61,7 @@ Partial Public Class frmInvTransfer
                 flxImportSN.Rows(i).Height = -1
             Next
 
-            If flxImport.Cols.Count = 0 Then
+            If flxImport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             Else
                 ' CompareMethod.Text makes header matching case-insensitive, but each header must
@@ -108,7 +108,7 @@ Partial Public Class frmInvTransfer
 
             End If
 
-            If flxImportSN.Cols.Count = 0 Then
+            If flxImportSN.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             Else
                 If StrComp("strPartNumber", flxImportSN(0, 1), CompareMethod.Text) <> 0 Then
