@@ -187,7 +187,7 @@ Public Class frmItemDescriptionImportExport
                 End If
             Next
 
-            If flxImportExport.Cols.Count = 0 Then
+            If flxImportExport.Cols.Count <= 1 Then
                 Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             End If
             If cn.State <> ConnectionState.Open Then cn.Open()
