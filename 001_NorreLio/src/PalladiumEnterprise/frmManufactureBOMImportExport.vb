@@ -219,7 +219,7 @@ Public Class frmManufactureBOMImportExport
             Next
 
             'Check the columns names are correct
-            If flxImportExport.Cols.Count = 0 Then Throw New Settings.ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If flxImportExport.Cols.Count <= 1 Then Throw New Settings.ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             ' Headers are compared without regard to case, but each one must be in its exact
             ' column position. A sheet with reordered columns is rejected.
             If StrComp("intType", flxImportExport.Item(0, 1), vbTextCompare) <> 0 Then Throw New Settings.ImportArgumentException("(Type): Import file is missing header (top row) and is therefore rejected.")
