@@ -338,12 +338,7 @@ Partial Friend Class frmPurchases
                     strPhoneNumber = ""
                 End Try
 
-                If strPhoneNumber.Length > 0 Then
-
-                    ' Continue For moves straight to the next row, so a blank SMS template also
-                    ' skips the e-mail block below for this row, even when its preference includes
-                    ' EMAIL.
-                    If String.IsNullOrWhiteSpace(strNotificationSMS) Then Continue For
+                If strPhoneNumber.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(strNotificationSMS) Then
 
                     Dim strNextUserSMS As String
                     strNextUserSMS = strNotificationSMS
