@@ -65,9 +65,9 @@ Public Class frmRptManBOMSetup
 
     Private Sub optAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAll.CheckedChanged
         If optAll.Checked Then
-            ' This must run while cmdSelectAll is still enabled. Select All toggles, so if every
-            ' item is already selected this clears the selection instead.
-            cmdSelectAll.PerformClick()
+            ' This must run while cmdSelectAll is still enabled. Select All toggles, so it runs
+            ' only when not every item is already selected.
+            If lvwLocations.SelectedItems.Count <> lvwLocations.Items.Count Then cmdSelectAll.PerformClick()
             lvwLocations.Enabled = False
             cmdSelectAll.Enabled = False
         Else
