@@ -37,7 +37,6 @@ Partial Public Class frmSales
         Else
             cMnd.CommandText += " AND bitIsHP = 1"
             ToolTip.SetToolTip(cboTerms, "Only Instalment Sale terms are listed. Once HP always HP.")
-            ToolTip.SetToolTip(cboTerms, "")
         End If
 
         Try
