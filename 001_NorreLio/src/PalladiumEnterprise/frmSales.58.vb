@@ -386,6 +386,7 @@ Partial Public Class frmSales
 
         Dim command As SqlCommand
         Dim transaction As SqlTransaction = Nothing
+        Dim blnCommitted As Boolean = False
         Try
 
             If cn.State <> ConnectionState.Open Then
@@ -421,6 +422,7 @@ Partial Public Class frmSales
 
             ' Send Notifications:
             transaction.Commit()
+            blnCommitted = True
 
 
             Dim scmd As New SqlCommand("SELECT priorityLevel FROM tblApprovalsDocLimit WHERE intApproverGroupId = @SQLGroupID AND strUserName = @SQLCurrentUser", cn)
@@ -450,7 +452,9 @@ Partial Public Class frmSales
             End Try
         End Try
 
-        FrmPODocsAwaitingApproval.DocsView.DeleteRow(lastclicked)
+        If blnCommitted Then
+            FrmPODocsAwaitingApproval.DocsView.DeleteRow(lastclicked)
+        End If
         mSystemVariables.TempBool = False
 
     End Sub
