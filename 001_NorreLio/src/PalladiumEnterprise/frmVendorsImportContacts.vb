@@ -135,7 +135,7 @@ Public Class frmVendorsImportContacts
                 Me.flxImportExport(lngRow, 0) = lngRow
                 Me.flxImportExport.Rows(lngRow).Height = -1
             Next
-            If Me.flxImportExport.Cols.Count = 0 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
+            If Me.flxImportExport.Cols.Count <= 1 Then Throw New ImportArgumentException("Excel sheet appears to be blank and is therefore rejected.")
             'Check Headers
             If StrComp("strName", Me.flxImportExport(0, 1), CompareMethod.Text) <> 0 Then Throw New ImportArgumentException("(Name): Import file is missing header (top row) and is therefore rejected.")
             ' Headers are matched by position and ignoring case, starting with strName in column 1
