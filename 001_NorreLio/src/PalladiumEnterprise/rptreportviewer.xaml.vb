@@ -669,7 +669,7 @@ Public Class RptReportViewer
                 Case strMultiPeriodIncomeStatement
                     Dim ucRptIncomeMulti As ucRptIncomeMulti = CType(objUserControl, ucRptIncomeMulti)
                     If Not IsNothing(ucRptIncomeMulti) Then
-                        If Not IsNothing(ucRptIncomeMulti.aReport) Then
+                        If Not IsNothing(ucRptIncomeMulti.aReportExport) Then
                             clExportReports.arSectionExportToExcel(strEmailSubject, ucRptIncomeMulti.aReportExport, False, Nothing, "", False, "", False, clExportReports.EnumPasswordType.None)
                         End If
                     End If
