@@ -1240,9 +1240,8 @@ Public Class ucGLAccountSegmentSetups
             mSystemVariables.ErrorDialog.Show(ex, parentForm)
         End Try
 
-        ' After an error Nothing is returned. The If in colCode_Validate reads that as False and
-        ' lets the rename through.
-        Return Nothing
+        ' After an error True is returned, so colCode_Validate refuses the rename.
+        Return True
     End Function
 
     Private Sub btnCreateNewAccounts_Click(sender As Object, e As RoutedEventArgs) Handles btnCreateNewAccounts.Click
