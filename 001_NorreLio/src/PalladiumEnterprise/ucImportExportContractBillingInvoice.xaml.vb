@@ -98,18 +98,20 @@ Public Class ucImportExportContractBillingInvoice
 
     ''' <summary>
     ''' Row 0 of the grid is the header row and supplies the column names; data starts at row 1.
-    ''' Cells are copied by position, so blank header cells may only come after the last named
-    ''' column, or later values shift under the wrong names. Every column is String, so values reach
+    ''' Columns with a blank header cell are left out, and each named column takes its cells from
+    ''' its own grid column. Every column is String, so values reach
     ''' the caller as text, and a repeated header name throws DuplicateNameException.
     ''' </summary>
     Public Shared Function C1FlexGridToDataSet(ByVal c1flexImport As C1.Win.C1FlexGrid.C1FlexGrid) As DataSet
         Dim dt As New DataTable()
         Dim ds As New DataSet()
+        Dim srcCols As New System.Collections.Generic.List(Of Integer)
 
         If c1flexImport.Cols.Count > 0 Then
             For intColumnsLoop As Integer = 0 To c1flexImport.Cols.Count - 1
                 If c1flexImport.Rows(0)(intColumnsLoop) <> String.Empty Then
                     dt.Columns.Add(c1flexImport.Rows(0)(intColumnsLoop))
+                    srcCols.Add(intColumnsLoop)
                 End If
             Next
         End If
@@ -118,7 +120,7 @@ Public Class ucImportExportContractBillingInvoice
             For intRowsLoop As Integer = 1 To c1flexImport.Rows.Count - 1
                 Dim dr As DataRow = dt.NewRow()
                 For intCtr As Integer = 0 To dt.Columns.Count - 1
-                    dr(intCtr) = c1flexImport.Rows(intRowsLoop)(intCtr)
+                    dr(intCtr) = c1flexImport.Rows(intRowsLoop)(srcCols(intCtr))
                 Next
                 dt.Rows.Add(dr)
             Next
