@@ -451,10 +451,14 @@ Partial Public Class winContractBillingInvoices
                 cmdCheckOrderNumber.Parameters.AddWithValue("@SQUserName", mSystemVariables.PL_oCurrentUser.UserName)
             End If
             cmdCheckOrderNumber.Parameters.AddWithValue("@SQDocNumber", txtDocNumber.Text)
-            ' With no earlier document MAX returns NULL, CStr fails, and the catch shows "No
-            ' further documents found.". This happens before ClearForm, so the open document stays
-            ' on screen.
-            strOrderNumberSQ = CStr(cmdCheckOrderNumber.ExecuteScalar)
+            ' With no earlier document MAX returns NULL, and "No further documents found." is
+            ' shown. This happens before ClearForm, so the open document stays on screen.
+            Dim objOrderNumber As Object = cmdCheckOrderNumber.ExecuteScalar
+            If objOrderNumber Is Nothing OrElse IsDBNull(objOrderNumber) Then
+                System.Windows.MessageBox.Show("No further documents found.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Information)
+                Exit Sub
+            End If
+            strOrderNumberSQ = CStr(objOrderNumber)
 
             ' If ClearForm returns False, navigation stops here and no document is loaded.
             If Not ClearForm(False, True) Then Exit Sub 'Clear the form without asking customer if wants to save the data
@@ -482,10 +486,9 @@ Partial Public Class winContractBillingInvoices
             txtShipTo.SelectAll()
             tableView1.FocusedRowHandle = 0 'to avoid unwanted actions, such as changing customer name etc
             SetWarehouseDetailsWhenOnlyOneRow()
-        Catch
-            ' Any failure in the lookup or the load shows this message, not only the case where no
-            ' earlier document exists.
-            System.Windows.MessageBox.Show("No further documents found.", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Information)
+        Catch ex As Exception
+            ' Any other failure, such as a connection error, is shown with its own details.
+            mSystemVariables.ErrorDialog.Show(ex, parentForm, False)
         Finally
             Try
                 ' The connection is closed whether or not navigation succeeded.
