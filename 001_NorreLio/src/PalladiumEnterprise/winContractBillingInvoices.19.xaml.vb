@@ -117,6 +117,7 @@ Partial Public Class winContractBillingInvoices
             rptSalesInvoice.Run(False)
 
             GrapeCity.ActiveReports.PrintExtension.Print(rptSalesInvoice.Document, True, True)
+            aViewer.Dispose()
 
             ' Failures from the forced collection are ignored so they cannot turn a finished print
             ' into an error.
@@ -183,10 +184,9 @@ Partial Public Class winContractBillingInvoices
 200:
                     ' A wrong password clears the box and shows the dialog again through label
                     ' 200, so the loop ends only on a match or a cancel. Cancel leaves the invoice
-                    ' recorded. With no user selected, SelectedItems(0) fails and the Catch ends
-                    ' the adjustment.
+                    ' recorded. With no user selected, the password counts as a failure.
                     If frmAuthCodes.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                        If Not oUsers.Item(frmAuthCodes.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(frmAuthCodes.txtPassword.Text) Then
+                        If frmAuthCodes.lvwUsers.SelectedItems.Count = 0 OrElse Not oUsers.Item(frmAuthCodes.lvwUsers.SelectedItems(0).Text).TestPasswordMatches(frmAuthCodes.txtPassword.Text) Then
                             System.Windows.MessageBox.Show("Password Failure!", System.Windows.Forms.Application.ProductName, MessageBoxButton.OK, MessageBoxImage.Warning)
                             frmAuthCodes.txtPassword.Clear()
                             GoTo 200
