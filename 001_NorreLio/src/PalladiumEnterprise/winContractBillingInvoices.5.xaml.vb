@@ -478,14 +478,14 @@ Partial Public Class winContractBillingInvoices
                                 Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strLocations"), FetchInvLocation(strPartNumber))
 
                                 ' Types 1 and 4 keep their quantities. All other types become a
-                                ' single "Each" with stock quantity -1.
+                                ' single "Each" with stock quantity 1.
                                 If CInt(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strInvType"))) = 1 Then
                                     Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strDiscountTax"), Math.Round(CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))) * CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strStockQty"))), 4))
                                 ElseIf CInt(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strInvType"))) = 4 Then
                                     Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strDiscountTax"), CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))))
                                 Else
                                     Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strQty"), 1D)
-                                    Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strStockQty"), -1D)
+                                    Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strStockQty"), 1D)
                                     Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strUnit"), "Each")
                                     Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strSellStockUnit"), "Each")
                                 End If
@@ -509,7 +509,7 @@ Partial Public Class winContractBillingInvoices
                         ' earlier item remains.
                         Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strDiscount"), Math.Round(CDec(0), 2))
                         ' Example: quantity 2.5 and factor 12 give 30.0000 here. Types other
-                        ' than 1 and 4 were reset to 1 × -1 and get -1.
+                        ' than 1 and 4 were reset to 1 × 1 and get 1.
                         Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strDiscountTax"), Math.Round(CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))) * CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strStockQty"))), 4))
                         ' The quantity is rounded to two decimals and stored back as text.
                         Me.dgDocItems.SetCellValue(intGridRow, dgDocItems.Columns("strQty"), Math.Round(CDec(Me.dgDocItems.GetCellValue(intGridRow, dgDocItems.Columns("strQty"))), 2).ToString)
