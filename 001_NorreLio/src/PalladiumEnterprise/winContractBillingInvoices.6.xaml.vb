@@ -121,12 +121,11 @@ Partial Public Class winContractBillingInvoices
             strCommand &= "END "
             strCommand &= "END "
             ' The entered text matches the part number or either barcode. Because of the LEFT
-            ' JOIN, an item passes if it has no price row at all or has a row for the customer's
-            ' price list. An item priced only on other price lists returns no row, and the
-            ' function then returns False. Inactive items never match.
+            ' JOIN on the customer's price list, an item passes whether or not it has a price row
+            ' for that list. Inactive items never match.
             strCommand &= "AS GPCalc, tblInv.decDefSaleQty, tblInv.bitVoucherEnabled, ISNULL(tblInv.strVoucherCode, '') AS strVoucherCode, tblInv.strDimProCode, tblInv.strExtendedDesc, tblInv.strUnitOfMeasure, tblInv.decMass, tblInv.decVolumetricWeight " _
-                    & " FROM tblInv LEFT OUTER JOIN tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber LEFT OUTER JOIN tblPricelists ON tblInvPrice.strPricelist = tblPricelists.strPricelist " _
-                    & "WHERE (tblInv.strPartNumber = @SQPart OR tblInv.strBarCode = @SQBarCode OR tblInv.strBarCode2 = @SQBarCode) AND (tblInvPrice.strPricelist = @SQPricelist OR tblInvPrice.strPricelist IS NULL) AND tblInv.bitInactive = 0 "
+                    & " FROM tblInv LEFT OUTER JOIN tblInvPrice ON tblInv.strPartNumber = tblInvPrice.strPartNumber AND tblInvPrice.strPricelist = @SQPricelist LEFT OUTER JOIN tblPricelists ON tblInvPrice.strPricelist = tblPricelists.strPricelist " _
+                    & "WHERE (tblInv.strPartNumber = @SQPart OR tblInv.strBarCode = @SQBarCode OR tblInv.strBarCode2 = @SQBarCode) AND tblInv.bitInactive = 0 "
 
             ' Outside BP tools mode, only items in categories with no security rows, or whose
             ' security rows name the current user, are found. Type 5 items pass regardless of
@@ -156,13 +155,14 @@ Partial Public Class winContractBillingInvoices
             End If
             cmd.Parameters.AddWithValue("@SQLocName", strDefaultInvLocation).SqlDbType = SqlDbType.NVarChar
 
-            ' Any failure while looking up the dated price is treated as no price, which leaves
-            ' the line price at 0.
+            ' A failure while looking up the dated price is passed on to the error handler
+            ' below.
             Dim decPriceByDocDate As Decimal? = Nothing
             Try
                 decPriceByDocDate = GetPricebyDocDate(strPart, dtpCreateDate.DateTime, strCustomerPricelist)
             Catch
                 decPriceByDocDate = Nothing
+                Throw
             End Try
 
             ' The row handle is captured once so every write below targets the same row, even
