@@ -175,12 +175,12 @@ Namespace NorreLio.PalladiumEnterprise
 
                         '  get the price by the document date
                         Dim decPriceByDocdate As Decimal? = Nothing
-                        ' A failed price lookup is swallowed and treated as no price, so the line
-                        ' still fills in with a price of 0.
+                        ' A failed price lookup is passed on to the lookup error handler below.
                         Try
                             decPriceByDocdate = GetPricebyDocDate(sPartNo, dtpCreateDate.DateTime, strCustomerPricelist)
                         Catch
                             decPriceByDocdate = Nothing
+                            Throw
                         End Try
 
 
@@ -387,8 +387,8 @@ Namespace NorreLio.PalladiumEnterprise
                                 dgDocItems.SetCellValue(Row, dgDocItems.Columns.Item("strLocations"), strLocExist)
 
                                 ' Only types 1 and 4 keep a real quantity, with stock qty
-                                ' following qty. Every other type is forced to qty -1, stock qty
-                                ' -1 and unit "Each", overriding the values set from the reader
+                                ' following qty. Every other type is forced to qty 1, stock qty
+                                ' 1 and unit "Each", overriding the values set from the reader
                                 ' above.
                                 If CInt(dgDocItems.GetCellValue(Row, dgDocItems.Columns.Item("strInvType"))) = 1 Then
                                     dgDocItems.SetFocusedRowCellValue(strStockQty, CDec(dgDocItems.GetCellValue(Row, dgDocItems.Columns.Item("strQty"))))
@@ -397,10 +397,10 @@ Namespace NorreLio.PalladiumEnterprise
                                     dgDocItems.SetFocusedRowCellValue(strStockQty, CDec(dgDocItems.GetCellValue(Row, dgDocItems.Columns.Item("strQty"))))
                                     dgDocItems.SetCellValue(Row, "strStockQty", CDec(dgDocItems.GetCellValue(Row, dgDocItems.Columns.Item("strQty"))))
                                 Else
-                                    dgDocItems.SetFocusedRowCellValue(strQty, CDec(-1))
-                                    dgDocItems.SetCellValue(Row, "strQty", CDec(-1))
-                                    dgDocItems.SetFocusedRowCellValue(strStockQty, CDec(-1))
-                                    dgDocItems.SetCellValue(Row, "strStockQty", CDec(-1))
+                                    dgDocItems.SetFocusedRowCellValue(strQty, CDec(1))
+                                    dgDocItems.SetCellValue(Row, "strQty", CDec(1))
+                                    dgDocItems.SetFocusedRowCellValue(strStockQty, CDec(1))
+                                    dgDocItems.SetCellValue(Row, "strStockQty", CDec(1))
                                     dgDocItems.SetFocusedRowCellValue(strUnit, "Each")
                                     dgDocItems.SetCellValue(Row, "strUnit", "Each")
                                     dgDocItems.SetFocusedRowCellValue(strSellStockUnit, "Each")
