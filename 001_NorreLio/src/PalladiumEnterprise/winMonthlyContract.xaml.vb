@@ -256,7 +256,9 @@ Public Class winMonthlyContract
             If currentCellInfo IsNot Nothing AndAlso currentCellInfo.Row IsNot Nothing Then
                 lstContractDT = dgDocItems.ItemsSource
                 ' The item source is set to Nothing and back so the grid shows the inserted line.
-                lstContractDT.Insert(tableView1.FocusedRowHandle, New ContractsDT())
+                Dim listIndex As Integer = dgDocItems.GetListIndexByRowHandle(currentCellInfo.Row.RowHandle.Value)
+                If listIndex < 0 OrElse listIndex > lstContractDT.Count Then listIndex = lstContractDT.Count
+                lstContractDT.Insert(listIndex, New ContractsDT())
                 Me.dgDocItems.ItemsSource = Nothing
                 Me.dgDocItems.ItemsSource = lstContractDT
             End If
@@ -281,10 +283,10 @@ Public Class winMonthlyContract
             ' A line with a nonzero lngId is already stored, so it is deleted from the database at
             ' once, not on Save. Answering No above leaves both the grid and the database
             ' unchanged.
-            If CLng(dgDocItems.GetFocusedRowCellValue("lngId")) <> 0 Then
-                objDal.ContractsDT_Delete(CLng(dgDocItems.GetFocusedRowCellValue("lngId")))
-            End If
             If currentCellInfo IsNot Nothing AndAlso currentCellInfo.Row IsNot Nothing Then
+                If CLng(dgDocItems.GetCellValue(currentCellInfo.Row.RowHandle.Value, "lngId")) <> 0 Then
+                    objDal.ContractsDT_Delete(CLng(dgDocItems.GetCellValue(currentCellInfo.Row.RowHandle.Value, "lngId")))
+                End If
 
                 ' When the only visible row is removed, a new row is added so the grid is never
                 ' left without one.
