@@ -673,8 +673,11 @@ Namespace NorreLio.PalladiumEnterprise
                         ReconRow.ReconReasonList = reconReasonList
                         ReconRow.dteDate = dtpReconDate.DateTime
                         ReconRow.IsEnabledReconcilling = True
-                        ' The new blank row is inserted above the focused row.
-                        itmSources.Insert(tableView1.FocusedRowHandle, ReconRow)
+                        ' The new blank row is inserted above the row under the menu, or at the end
+                        ' for a row without a list index.
+                        Dim listIndex As Integer = dgDocItems.GetListIndexByRowHandle(menuInfo.Row.RowHandle.Value)
+                        If listIndex < 0 OrElse listIndex > itmSources.Count Then listIndex = itmSources.Count
+                        itmSources.Insert(listIndex, ReconRow)
 
                         Me.dgDocItems.ItemsSource = itmSources
 
