@@ -61,9 +61,9 @@ Public Class arCustAgedRGSum
     Private Sub Section2_Format(sender As Object, e As EventArgs) Handles Section2.Format
         ' This changes only the heading, and only if its text contains "Summary".
         If DueDate.Value Then
-            Text13.Text = (Text13.Text).Replace("Summary", "Summary (Document Due Date)")
+            Text13.Text = (Text13.Text).Replace("Summary (Document Due Date)", "Summary").Replace("Summary", "Summary (Document Due Date)")
         Else
-            Text13.Text = (Text13.Text).Replace("Summary", "Summary (Document Date)")
+            Text13.Text = (Text13.Text).Replace("Summary (Document Date)", "Summary").Replace("Summary", "Summary (Document Date)")
         End If
     End Sub
 
