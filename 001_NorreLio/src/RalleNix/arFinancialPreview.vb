@@ -159,7 +159,7 @@ Public Class arFinancialPreview
     ''' 1000-400+50-300-20 = 330 and the line after tax is 270.
     ''' </summary>
     Private Sub GroupFooterSection2_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooterSection2.Format
-        If Fields("GroupSeq").Value = 2 Then
+        If Fields("GroupSeq").Value = 1 Then
             GroupSeqTotal1.Value = TotalRevenueGP.Value - TotalCostOfSales.Value
             GroupSeqTotal2.Value = TotalFPRevenueGP.Value - TotalFPCostOfSales.Value
 
