@@ -182,7 +182,7 @@ Partial Public Class arProjFinInfo
         '
         Me.TextBox1.DataField = "dteLeftDate"
         Me.TextBox1.Height = 0.15!
-        Me.TextBox1.Left = 6.3!
+        Me.TextBox1.Left = 6.435!
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.OutputFormat = resources.GetString("TextBox1.OutputFormat")
         Me.TextBox1.Style = "background-color: White; color: Black; font-size: 8pt; text-align: left"
