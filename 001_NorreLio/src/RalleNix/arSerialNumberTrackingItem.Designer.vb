@@ -516,7 +516,7 @@ Partial Public Class arSerialNumberTrackingItem
         Me.SumofQuantity1.Style = "background-color: White; color: Black; font-size: 8pt; font-weight: bold; text-a" &
     "lign: right"
         Me.SumofQuantity1.SummaryGroup = "GroupHeaderSection2"
-        Me.SumofQuantity1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.All
+        Me.SumofQuantity1.SummaryRunning = GrapeCity.ActiveReports.SectionReportModel.SummaryRunning.None
         Me.SumofQuantity1.SummaryType = GrapeCity.ActiveReports.SectionReportModel.SummaryType.SubTotal
         Me.SumofQuantity1.Text = "Sum ({tblSerialNumberTracking.decQty}, {tblSerialNumberTracking.strPartNumber})"
         Me.SumofQuantity1.Top = 0!
