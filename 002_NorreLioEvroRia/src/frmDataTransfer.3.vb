@@ -262,8 +262,8 @@ Partial Public Class frmDataTransfer
                            & "OrderNumber, SalesmanCode, Message01, Message02, Message03, Terms, CurrencyCode, ExchangeRate, DiscountPercent, " _
                            & "Total, FCurrTotal, TotalTax, FCurrTotalTax " _
                            & "FROM HistoryHeader " _
-                           & "WHERE DocumentDate >= '" & dteTranStartDate.ToString("yyyy-MM-dd 00:00:00") & "' " _
-                           & "AND DocumentDate < '" & dteTranEndDate.ToString("yyyy-MM-dd 00:00:00") & "'"
+                           & "WHERE DocumentDate >= '" & dteTranStartDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "' " _
+                           & "AND DocumentDate < '" & dteTranEndDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "'"
                 ' History Lines
             Case 120
                 strSQLText = "SELECT UserID, DocumentType, DocumentNumber, ItemCode, SearchType, " _
@@ -274,8 +274,8 @@ Partial Public Class frmDataTransfer
                            & "Physical, LinkNum, MultiStore, LinkDocumentType, QtyLeft " _
                            & "FROM HistoryLines " _
                            & "WHERE SearchType IN (4,6,7) " _
-                           & "AND (DDate >= '" & dteTranStartDate.ToString("yyyy-MM-dd 00:00:00") & "' " _
-                           & "AND DDate < '" & dteTranEndDate.ToString("yyyy-MM-dd 00:00:00") & "')"
+                           & "AND (DDate >= '" & dteTranStartDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "' " _
+                           & "AND DDate < '" & dteTranEndDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "')"
                 'Ledger Transactions
             Case 121
                 ' Returns at most 5000 rows with AutoNumber above lngAutoNo, filtered by number
@@ -295,8 +295,8 @@ Partial Public Class frmDataTransfer
                            & "CurrAmt " _
                            & "FROM OpenItem " _
                            & "WHERE " & _
-                           "dDate >= '" & dteTranStartDate.ToString("yyyy-MM-dd 00:00:00") & "' " _
-                           & "AND dDate < '" & dteTranEndDate.ToString("yyyy-MM-dd 00:00:00") & "'"
+                           "dDate >= '" & dteTranStartDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "' " _
+                           & "AND dDate < '" & dteTranEndDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "'"
 
             Case 123
                 ' With the override set, the picker's date replaces the table minimum and its time
@@ -305,7 +305,7 @@ Partial Public Class frmDataTransfer
                 ' empty table MaxDate is NULL.
                 If chkOverride.Checked = True Then
                     Dim dteMinDate As Date = dtpMinDate.Value
-                    strSQLText = "SELECT '" & dteMinDate.ToString("yyyy-MM-dd 00:00:00") & "' AS MinDate, " _
+                    strSQLText = "SELECT '" & dteMinDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "' AS MinDate, " _
                                & "MAX(DocumentDate) AS MaxDate FROM HistoryHeader"
                 Else
                     strSQLText = "SELECT MIN(DocumentDate) AS MinDate, " _
@@ -315,7 +315,7 @@ Partial Public Class frmDataTransfer
             Case 124
                 If chkOverride.Checked = True Then
                     Dim dteMinDate As Date = dtpMinDate.Value
-                    strSQLText = "SELECT '" & dteMinDate.ToString("yyyy-MM-dd 00:00:00") & "' AS MinDate, " _
+                    strSQLText = "SELECT '" & dteMinDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "' AS MinDate, " _
                                & "MAX(DDate) AS MaxDate FROM HistoryLines"
                 Else
                     strSQLText = "SELECT MIN(DDate) AS MinDate, " _
@@ -325,7 +325,7 @@ Partial Public Class frmDataTransfer
             Case 125
                 If chkOverride.Checked = True Then
                     Dim dteMinDate As Date = dtpMinDate.Value
-                    strSQLText = "SELECT '" & dteMinDate.ToString("yyyy-MM-dd 00:00:00") & "' AS MinDate, " _
+                    strSQLText = "SELECT '" & dteMinDate.ToString("yyyy-MM-dd 00:00:00", System.Globalization.CultureInfo.InvariantCulture) & "' AS MinDate, " _
                                & "MAX(dDate) AS MaxDate FROM OpenItem"
                 Else
                     strSQLText = "SELECT MIN(dDate) AS MinDate, " _
