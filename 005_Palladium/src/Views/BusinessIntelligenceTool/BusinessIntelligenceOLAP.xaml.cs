@@ -362,9 +362,8 @@ namespace Palladium.Views.BusinessIntelligenceTool
             try
             {
                 // The file goes into the user's Internet cache with a timestamp in its name. The
-                // hh format is a 12-hour clock, so 01:00 and 13:00 on the same day give the same
-                // name, and the second export overwrites the first.
-                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".docx");
+                // HH format is the 24-hour clock.
+                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".docx");
                 if (!string.Empty.Equals(path))
                 {
                     pivotGrid.ExportToDocx(path);
@@ -382,7 +381,7 @@ namespace Palladium.Views.BusinessIntelligenceTool
         {
             try
             {
-                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".pdf");
+                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".pdf");
                 if (!string.Empty.Equals(path))
                 {
                     pivotGrid.ExportToPdf(path);
@@ -417,7 +416,7 @@ namespace Palladium.Views.BusinessIntelligenceTool
         {
             try
             {
-                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".xlsx");
+                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".xlsx");
                 if (!string.Empty.Equals(path))
                 {
                     DevExpress.XtraPivotGrid.PivotXlsxExportOptions options = new DevExpress.XtraPivotGrid.PivotXlsxExportOptions();
@@ -836,7 +835,7 @@ namespace Palladium.Views.BusinessIntelligenceTool
         {
             try
             {
-                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".docx");
+                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".docx");
                 if (!string.Empty.Equals(path))
                 {
                     pivotGrid.ExportToDocx(path);
@@ -853,7 +852,7 @@ namespace Palladium.Views.BusinessIntelligenceTool
         {
             try
             {
-                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".pdf");
+                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".pdf");
                 if (!string.Empty.Equals(path))
                 {
                     pivotGrid.ExportToPdf(path);
@@ -871,7 +870,7 @@ namespace Palladium.Views.BusinessIntelligenceTool
         {
             try
             {
-                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddhhmmss}", DateTime.Now) + ".xlsx");
+                string path = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), ReplaceUnwantedCharaters(_businessIntelligenceOLAPViewModel.SelectedBI.ViewName) + "_" + string.Format("{0:yyyyMMddHHmmss}", DateTime.Now) + ".xlsx");
                 if (!string.Empty.Equals(path))
                 {
                     pivotGrid.ExportToXlsx(path);
