@@ -339,7 +339,7 @@ namespace Palladium.ViewModels
                         // already have that row and that column.
                         table.Rows[dimension.LineNo][dimension.ColNo] = dimension.Value;
 
-                        table.Columns.Add("Sell Qty");
+                        table.Columns.Add(_isAccountsPayable ? "Buy Qty" : "Sell Qty");
                         // Row 0 is skipped, and so is column 0 for each row. The product covers
                         // every column except the last one, which holds the quantity.
                         for (int i = 1; i <= table.Rows.Count - 1; i++)
