@@ -1197,9 +1197,8 @@ namespace Palladium.ViewModels.Warehouse
                         aViewer.Dock = DockStyle.Fill;
 
 
-                        // The "hh" in the format is the 12-hour clock, so morning and afternoon
-                        // runs at the same clock time produce the same file name.
-                        string tempPDF = System.Environment.GetFolderPath(System.Environment.SpecialFolder.InternetCache) + "\\BatchListReport_ContainerMenifest" + System.DateTime.Now.ToString("yyyyMMddhhmmss") + ".pdf";
+                        // The "HH" in the format is the 24-hour clock.
+                        string tempPDF = System.Environment.GetFolderPath(System.Environment.SpecialFolder.InternetCache) + "\\BatchListReport_ContainerMenifest" + System.DateTime.Now.ToString("yyyyMMddHHmmss") + ".pdf";
                         // The viewer is created only to hold the batch document for export. It is
                         // never shown.
                         aViewer.Document = areport.Document;
