@@ -1026,10 +1026,9 @@ namespace Palladium.ViewModels.Warehouse
                     reportViewer.Name = "aViewer";
                     reportViewer.Dock = System.Windows.Forms.DockStyle.Fill;
                     string _filePath;
-                    // A timestamp keeps batch PDFs from overwriting each other. "hh" is a 12-hour
-                    // clock with no AM/PM, so morning and evening runs at the same clock time
-                    // produce the same name.
-                    _filePath = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) + "\\BatchListReport_PackSlip" + DateTime.Now.ToString("yyyyMMddhhmmss") + ".pdf";
+                    // A timestamp keeps batch PDFs from overwriting each other. "HH" is the
+                    // 24-hour clock.
+                    _filePath = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) + "\\BatchListReport_PackSlip" + DateTime.Now.ToString("yyyyMMddHHmmss") + ".pdf";
                     // The document is assigned before Run, and Run fills that same document, so
                     // the export sees the rendered pages.
                     reportViewer.Document = reportArPrintBatches.Document;
