@@ -96,7 +96,7 @@ Public Class frmRptBalSheet
             ' Mid gets a length of -11, which throws; the Catch below shows that as a message.
             SQLStr = Mid(SQLStr, 1, Len(SQLStr) - 11)
 
-            SQLStr = SQLStr & " ORDER BY intGLNumber"
+            SQLStr = SQLStr & " ORDER BY intGLNumber, strDesc"
             Dim cm As SqlCommand = New SqlCommand(SQLStr, cn)
             ' One parameter serves every UNION block, so all companies use the same as-at date.
             cm.Parameters.AddWithValue("@SQAsAtDate", OptionsForm.ucRptBalSheetSetup.dtpAsAt.EditValue)
@@ -171,10 +171,10 @@ Public Class frmRptBalSheet
                                                 "WHERE (tblJournal.dteJournalDate <= @SQAsAtDate) " & _
                                                 "AND tblJournalEnt.intGLNumber >= @SQintGLNumberFrom " & _
                                                 "AND tblJournalEnt.intGLNumber <= @SQintGLNumberTo", cn)
-                    Dim cmOB_Balance As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts " & _
+                    Dim cmOB_Balance As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts " & _
                                                       "WHERE intGLNumber >= @SQintGLNumberFrom " & _
                                                       "AND intGLNumber <= @SQintGLNumberTo", cn)
-                    Dim cmOB_BalanceQ4 As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccounts " & _
+                    Dim cmOB_BalanceQ4 As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccounts " & _
                                                   "WHERE intGLNumber >= @SQintGLNumberFrom " & _
                                                   "AND intGLNumber <= @SQintGLNumberTo", cn)
                     ' ExecuteScalar takes the first flagged account. With none flagged it returns
@@ -198,8 +198,8 @@ Public Class frmRptBalSheet
 
                     Dim dblCurrentEarningTRANS As Decimal = cmTrnsCurYr.ExecuteScalar
                     Dim dblCurrentEarningQ4TRANS As Decimal = cmTrnsQ4CurYr.ExecuteScalar
-                    ' SUM without ISNULL gives NULL when no account is in the range, and
-                    ' converting that to Decimal throws.
+                    ' ISNULL gives 0 when no account is in the range, so no NULL reaches the
+                    ' conversion to Decimal.
                     Dim dblCurrentEarningOB As Decimal = cmOB_Balance.ExecuteScalar
                     Dim dblCurrentEarningQ4OB As Decimal = cmOB_BalanceQ4.ExecuteScalar
 
@@ -227,10 +227,10 @@ Public Class frmRptBalSheet
                                                  "WHERE (tblJournalLY.dteJournalDate <= @SQAsAtDate) " & _
                                                  "AND tblJournalEntLY.intGLNumber >= @SQintGLNumberFrom " & _
                                                  "AND tblJournalEntLY.intGLNumber <= @SQintGLNumberTo", cn)
-                    Dim cmOB_BalanceLY As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY " & _
+                    Dim cmOB_BalanceLY As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY " & _
                                                           "WHERE intGLNumber >= @SQintGLNumberFrom " & _
                                                           "AND intGLNumber <= @SQintGLNumberTo", cn)
-                    Dim cmOB_BalanceQ4LY As New SqlCommand("SELECT SUM(decOpenBalance) FROM tblAccountsLY " & _
+                    Dim cmOB_BalanceQ4LY As New SqlCommand("SELECT ISNULL(SUM(decOpenBalance),0) FROM tblAccountsLY " & _
                                                         "WHERE intGLNumber >= @SQintGLNumberFrom " & _
                                                         "AND intGLNumber <= @SQintGLNumberTo", cn)
                     intGLNoCEarnings = CType(LinkCE_LastYr.ExecuteScalar, Integer)
