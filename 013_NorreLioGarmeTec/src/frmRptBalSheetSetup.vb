@@ -32,7 +32,7 @@ Public Class frmRptBalSheetSetup
             OK_Button.Enabled = False
 
             MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Cancel_Button.PerformClick()
+            Cancel_Button_Click(Cancel_Button, EventArgs.Empty)
         End Try
 
         Dim dpix As Int32
