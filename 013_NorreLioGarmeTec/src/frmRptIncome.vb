@@ -87,7 +87,7 @@ Public Class frmRptIncome
             ' checked or neither year option is set, the string is empty, Mid gets a length of -11
             ' and throws, and the Catch reports that and reopens the options.
             strCashFlowSQL = Mid(strCashFlowSQL, 1, Len(strCashFlowSQL) - 11)
-            strCashFlowSQL = strCashFlowSQL & " ORDER BY intAccType, intAccClass, intGLNumber"
+            strCashFlowSQL = strCashFlowSQL & " ORDER BY intAccType, intAccClass, intGLNumber, strDesc"
 
             objCmd = New SqlCommand(strCashFlowSQL, cn)
             ' Both ends of the date range are inclusive (>= and <=).
