@@ -53,7 +53,7 @@ Public Class frmRptIncomeDTSet
             OK_Button.Enabled = False
             MessageBox.Show(exp.Message, Application.ProductName, MessageBoxButtons.OK, _
                                         MessageBoxIcon.Exclamation)
-            Cancel_Button.PerformClick()
+            Cancel_Button_Click(Cancel_Button, EventArgs.Empty)
         End Try
 
         '... grab DPI
