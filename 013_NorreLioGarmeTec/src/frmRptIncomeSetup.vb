@@ -35,7 +35,7 @@ Public Class frmRptIncomeSetup
             OK_Button.Enabled = False
             Dim sCaption As String = Application.ProductName
             MessageBox.Show(Ex.Message, sCaption, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Cancel_Button.PerformClick()
+            Cancel_Button_Click(Cancel_Button, EventArgs.Empty)
         End Try
 
         Using g As Graphics = Me.CreateGraphics()
