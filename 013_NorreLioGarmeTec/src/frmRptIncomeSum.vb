@@ -65,11 +65,13 @@ Public Class frmRptIncomeSum
             strEmpTitle = ""
             strDepTitle = ""
 
-            ' The five section titles are shared by all ticked companies, so the first company in
-            ' check order whose rows reach a section sets that section's title for every company.
+            ' The five section titles are reset for each ticked company, so each company's title
+            ' rows carry its own first account of each section.
+            Dim companyTitles As New Dictionary(Of String, String())
             For Each Company As ListViewItem In MCRMain.lvwCompanies.CheckedItems
                 'Add the company to the list
                 Companies.Add(Company.Text)
+                strTotalRev = "" : strTotalGP = "" : strCOSTitle = "" : strEmpTitle = "" : strDepTitle = ""
 
                 'Change database
                 cn.ChangeDatabase("paldb" & Company.Text)
@@ -160,6 +162,7 @@ Public Class frmRptIncomeSum
                     Loop
                     reader.Close()
                 End Using
+                companyTitles(Company.Text) = New String() {strTotalRev, strTotalGP, strCOSTitle, strEmpTitle, strDepTitle}
             Next Company
 
             ' Adds one title row per company for each of the five sections, so every company shows
@@ -171,6 +174,8 @@ Public Class frmRptIncomeSum
                 'Get company name
                 Dim strCoName As String = New SqlClient.SqlCommand("SELECT strName FROM tblCompany", cn).ExecuteScalar()
 
+                Dim titles As String() = companyTitles(Company.Text)
+                strTotalRev = titles(0) : strTotalGP = titles(1) : strCOSTitle = titles(2) : strEmpTitle = titles(3) : strDepTitle = titles(4)
                 Dim aRow As DataRow = myDataSet.tblIncome.Rows.Add()
                 aRow(0) = strCoName
                 aRow(1) = 4
@@ -213,23 +218,23 @@ Public Class frmRptIncomeSum
                 Dim aRow As DataRow = myDataSet.tblIncome.Rows(iRow)
                 Select Case CInt(aRow(4))
                     Case 0
-                        If strTotalRev = "" And CStr(aRow(2)) = "" Then
+                        If CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 1
-                        If strCOSTitle = "" And CStr(aRow(2)) = "" Then
+                        If CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 2
-                        If strTotalGP = "" And CStr(aRow(2)) = "" Then
+                        If CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 3
-                        If strEmpTitle = "" And CStr(aRow(2)) = "" Then
+                        If CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                     Case 4
-                        If strDepTitle = "" And CStr(aRow(2)) = "" Then
+                        If CStr(aRow(2)) = "" Then
                             bolDelRow = True
                         End If
                 End Select
