@@ -42,7 +42,7 @@ Public Class frmRptIncomeSumSet
             MessageBox.Show(ex.Message, Application.ProductName,
                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Closes the dialog with a Cancel result. The DPI step below still runs.
-            Cancel_Button.PerformClick()
+            Cancel_Button_Click(Cancel_Button, EventArgs.Empty)
         End Try
 
         Dim dpiWidth As Int32
