@@ -48,7 +48,7 @@ Public Class frmRptTrialBalSetup
             OK_Button.Enabled = False
             MessageBox.Show(ex.Message, System.Windows.Forms.Application.ProductName, _
                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Cancel_Button.PerformClick()
+            Cancel_Button_Click(Cancel_Button, EventArgs.Empty)
 
         End Try
 
