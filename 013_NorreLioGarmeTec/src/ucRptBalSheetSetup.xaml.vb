@@ -78,7 +78,7 @@ Public Class ucRptBalSheetSetup
             ' last company. Every SELECT appended above must keep ending in exactly that suffix,
             ' or this cut removes the wrong characters.
             CmdString = Mid(CmdString, 1, Len(CmdString) - 11)
-            CmdString = CmdString & " ORDER BY intGLNumber"
+            CmdString = CmdString & " ORDER BY intGLNumber, strDesc"
 
             Dim cmd As New SqlCommand(CmdString, cn)
 
@@ -319,6 +319,8 @@ Public Class ucRptBalSheetSetup
             Dim dxErr As New DXChildErrorDialog
             dxErr.Show(ex, False)
             dxErr.ShowDialog()
+            ' Drop any rows read before the error so no report is built from part of the data.
+            myDataSet.Clear()
 
         Finally
 
