@@ -66,7 +66,7 @@ Public Class ucRptTrialBalSetup
             ' Cuts the trailing " UNION ALL " (11 characters with its spaces). This needs at least
             ' one SELECT to have been added; only the current and previous year options add one.
             strSQL = Mid(strSQL, 1, Len(strSQL) - 11) ' Remove the last UNION ALL from the string
-            strSQL = strSQL & " ORDER BY intAccType, intGLNumber"
+            strSQL = strSQL & " ORDER BY intAccType, intGLNumber, strDesc"
 
             Dim cmd As New SqlCommand(strSQL, cn)
             ' This one parameter is shared by every SELECT in the union.
