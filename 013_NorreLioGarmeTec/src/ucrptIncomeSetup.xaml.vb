@@ -64,7 +64,7 @@ Partial Public Class ucRptIncomeSetup
 
             ' After a UNION the ORDER BY sorts the combined result. This places the same account
             ' from different companies side by side for the merge in the reader loop.
-            mySQ = mySQ & " ORDER BY intAccType, intAccClass, intGLNumber"
+            mySQ = mySQ & " ORDER BY intAccType, intAccClass, intGLNumber, strDesc"
 
             Dim myCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(mySQ, cn)
 
