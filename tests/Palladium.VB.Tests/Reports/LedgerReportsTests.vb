@@ -95,6 +95,16 @@ Namespace Reports
                 Dim table As DataTable = ReportSetupRun.Field(Of arIncome)(frm, "aReport").DsBalSheet1.tblBalSheet
                 Assert.Equal({"4000|1000.00", "6000|400.00"}, Rows(table, "{0}|{1:0.00}", "GLNumber", "Balance").Where(Function(r) Not r.EndsWith("|0.00")).ToArray())
                 Assert.Equal(LedgerBalance("3100"), Sum(table.Select("Type = 4").CopyToDataTable(), "Balance") - Sum(table.Select("Type = 5").CopyToDataTable(), "Balance"))
+
+                ' The profit lines as the report prints them: the gross profit after the cost of sales, then
+                ' the operating profit after the expenses.
+                Dim report = ReportSetupRun.Field(Of arIncome)(frm, "aReport")
+                Dim footer = report.Sections("GroupFooterSection2")
+                Dim oTotal = DirectCast(footer.Controls("GroupSeqTotal1"), GrapeCity.ActiveReports.SectionReportModel.TextBox)
+                Dim lines As New List(Of Decimal)
+                AddHandler footer.Format, Sub(s, e) If footer.Visible Then lines.Add(CDec(oTotal.Value))
+                report.Run(False)
+                Assert.Equal({1000D, 600D}, lines.Take(2))
             End Using
         End Sub
 
