@@ -127,7 +127,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
 
                 //PART B
-                IEnumerable<string> getJournalCenterData = await _salesDB.GetJournalCenterData(Convert.ToInt64(invoiceDoc.JourID), _isCurrentYearAdj);
+                IEnumerable<string> getJournalCenterData = await _salesDB.GetJournalCenterData(Convert.ToInt64(invoiceDoc?.JourID), _isCurrentYearAdj);
                 if(getJournalCenterData != null && getJournalCenterData.Count() > 0)
                 { 
                     foreach(string s in getJournalCenterData)
@@ -141,7 +141,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // allocation.
                     if (MessageBox.Show(string.Format(SystemVariables.ProfitCenterAllocDisable, message), SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) == WinForms.DialogResult.Yes)
                     {
-                        await _salesDB.RemoveCenterAllocation(Convert.ToInt64(invoiceDoc.JourID), _isCurrentYearAdj);
+                        await _salesDB.RemoveCenterAllocation(Convert.ToInt64(invoiceDoc?.JourID), _isCurrentYearAdj);
                     }
                     else
                     {
@@ -459,32 +459,33 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         DataTable dataTable = optDocLinesViewModel.DataTableFromGridOptional.Copy();
 
-                        // Dialog rows map to grid lines by index. This assumes the lines with part
-                        // numbers come first, since only those were sent to the dialog.
+                        // Dialog rows map by index to the grid lines with part numbers, since
+                        // only those were sent to the dialog.
+                        List<SalesEntity> numberedEntities = this.SalesEntities.Where(x => !string.IsNullOrEmpty(x.Number)).ToList();
                         for (int i = 0; i < dataTable.Rows.Count; i++)
                         {
                             if (!string.IsNullOrEmpty(dataTable.Rows[i]["Number"].ToString()))
                             {
-                                this.SalesEntities[i].Line1 = string.IsNullOrEmpty(dataTable.Rows[i]["Field1"].ToString()) ? string.Empty : dataTable.Rows[i]["Field1"].ToString();
-                                this.SalesEntities[i].Line2 = string.IsNullOrEmpty(dataTable.Rows[i]["Field2"].ToString()) ? string.Empty : dataTable.Rows[i]["Field2"].ToString();
-                                this.SalesEntities[i].Line3 = string.IsNullOrEmpty(dataTable.Rows[i]["Field3"].ToString()) ? string.Empty : dataTable.Rows[i]["Field3"].ToString();
-                                this.SalesEntities[i].Line4 = string.IsNullOrEmpty(dataTable.Rows[i]["Field4"].ToString()) ? string.Empty : dataTable.Rows[i]["Field4"].ToString();
-                                this.SalesEntities[i].Line5 = string.IsNullOrEmpty(dataTable.Rows[i]["Field5"].ToString()) ? string.Empty : dataTable.Rows[i]["Field5"].ToString();
-                                this.SalesEntities[i].Line6 = string.IsNullOrEmpty(dataTable.Rows[i]["Field6"].ToString()) ? string.Empty : dataTable.Rows[i]["Field6"].ToString();
-                                this.SalesEntities[i].Line7 = string.IsNullOrEmpty(dataTable.Rows[i]["Field7"].ToString()) ? string.Empty : dataTable.Rows[i]["Field7"].ToString();
-                                this.SalesEntities[i].Line8 = string.IsNullOrEmpty(dataTable.Rows[i]["Field8"].ToString()) ? string.Empty : dataTable.Rows[i]["Field8"].ToString();
-                                this.SalesEntities[i].Line9 = string.IsNullOrEmpty(dataTable.Rows[i]["Field9"].ToString()) ? string.Empty : dataTable.Rows[i]["Field9"].ToString();
-                                this.SalesEntities[i].Line10 = string.IsNullOrEmpty(dataTable.Rows[i]["Field10"].ToString()) ? string.Empty : dataTable.Rows[i]["Field10"].ToString();
-                                this.SalesEntities[i].Line11 = string.IsNullOrEmpty(dataTable.Rows[i]["Field11"].ToString()) ? string.Empty : dataTable.Rows[i]["Field11"].ToString();
-                                this.SalesEntities[i].Line12 = string.IsNullOrEmpty(dataTable.Rows[i]["Field12"].ToString()) ? string.Empty : dataTable.Rows[i]["Field12"].ToString();
+                                numberedEntities[i].Line1 = string.IsNullOrEmpty(dataTable.Rows[i]["Field1"].ToString()) ? string.Empty : dataTable.Rows[i]["Field1"].ToString();
+                                numberedEntities[i].Line2 = string.IsNullOrEmpty(dataTable.Rows[i]["Field2"].ToString()) ? string.Empty : dataTable.Rows[i]["Field2"].ToString();
+                                numberedEntities[i].Line3 = string.IsNullOrEmpty(dataTable.Rows[i]["Field3"].ToString()) ? string.Empty : dataTable.Rows[i]["Field3"].ToString();
+                                numberedEntities[i].Line4 = string.IsNullOrEmpty(dataTable.Rows[i]["Field4"].ToString()) ? string.Empty : dataTable.Rows[i]["Field4"].ToString();
+                                numberedEntities[i].Line5 = string.IsNullOrEmpty(dataTable.Rows[i]["Field5"].ToString()) ? string.Empty : dataTable.Rows[i]["Field5"].ToString();
+                                numberedEntities[i].Line6 = string.IsNullOrEmpty(dataTable.Rows[i]["Field6"].ToString()) ? string.Empty : dataTable.Rows[i]["Field6"].ToString();
+                                numberedEntities[i].Line7 = string.IsNullOrEmpty(dataTable.Rows[i]["Field7"].ToString()) ? string.Empty : dataTable.Rows[i]["Field7"].ToString();
+                                numberedEntities[i].Line8 = string.IsNullOrEmpty(dataTable.Rows[i]["Field8"].ToString()) ? string.Empty : dataTable.Rows[i]["Field8"].ToString();
+                                numberedEntities[i].Line9 = string.IsNullOrEmpty(dataTable.Rows[i]["Field9"].ToString()) ? string.Empty : dataTable.Rows[i]["Field9"].ToString();
+                                numberedEntities[i].Line10 = string.IsNullOrEmpty(dataTable.Rows[i]["Field10"].ToString()) ? string.Empty : dataTable.Rows[i]["Field10"].ToString();
+                                numberedEntities[i].Line11 = string.IsNullOrEmpty(dataTable.Rows[i]["Field11"].ToString()) ? string.Empty : dataTable.Rows[i]["Field11"].ToString();
+                                numberedEntities[i].Line12 = string.IsNullOrEmpty(dataTable.Rows[i]["Field12"].ToString()) ? string.Empty : dataTable.Rows[i]["Field12"].ToString();
                             }
                         }
 
                         if (isEnableSaveButton)
                         {
                             List<OptDocLinesGridDataFillEntity> lstInv1 = new List<OptDocLinesGridDataFillEntity>();
-                            // Each saved row takes the line number of the grid line at the same
-                            // index and is keyed by the current document number.
+                            // Each saved row takes the line number of the part-numbered grid line
+                            // at the same index and is keyed by the current document number.
                             for (int i = 0; i < optDocLinesViewModel.DataTableFromGridOptional.Rows.Count; i++)
                             {
                                 lstInv1.Add(new OptDocLinesGridDataFillEntity
@@ -502,7 +503,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     Field11 = optDocLinesViewModel.DataTableFromGridOptional.Rows[i]["Field11"].ToString(),
                                     Field12 = optDocLinesViewModel.DataTableFromGridOptional.Rows[i]["Field12"].ToString(),
                                     DocID = DocNumber,
-                                    LineNo = SalesEntities[i].LineNumber
+                                    LineNo = numberedEntities[i].LineNumber
                                 });
                             }
 
@@ -623,6 +624,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         // Once one read fails with the known deserialisation error message, no
                         // later line is read. The tax objects are then rebuilt after the grid is
                         // filled.
+                        o = null;
                         if (!isDeserializeException && salesREDTCustomEntities[i].imgTaxObj != null)
                         {
                             try
@@ -641,9 +643,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 }
                             }
                         }
-                        // Each recalled line takes the tax object from the last read that
-                        // succeeded, because o is only reassigned when a line carries stored tax
-                        // data and deserialising is still being tried. Lines with a dimension
+                        // Each recalled line takes only the tax object read from its own stored
+                        // tax data, and null when it has none or it could not be read. Lines with a dimension
                         // profile get a quantity of 1 or -1 that keeps the stored sign, so a
                         // stored -4 becomes -1 and 4 becomes 1. Every other line keeps its stored
                         // quantity.
@@ -727,8 +728,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     IsViewImagesEnabled = count > 0;
 
                     // Saved dimensions are matched by position in the recalled grid, so a
-                    // dimension row whose DocLineNo is 2 attaches to the third line. Only the
-                    // first match for each line is used.
+                    // dimension row whose DocLineNo is 2 attaches to the third line. All
+                    // matches for each line are added to its profile.
                     InvoiceDocDimensionsEntity dimension = observableSavedDimensionList.Where(x => x.DocLineNo == i).FirstOrDefault();
                     if (observableSavedDimensionList != null && observableSavedDimensionList.Count > 0 && dimension != null)
                     {
@@ -739,15 +740,18 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                         LineDimensionProfileEntity lineDimensionProfileEntity = new LineDimensionProfileEntity();
                         lineDimensionProfileEntity.DocGUID = SalesEntities[i].DimensionGUID;
-                        DimensionsEntity dimensionData = new DimensionsEntity();
-                        dimensionData.LineNo = dimension.DimLineNo;
-                        dimensionData.ColNo = dimension.DimColNo;
-                        dimensionData.Value = dimension.Value;
-                        dimensionData.ColHeading = dimension.DimColHeading;
-                        dimensionData.Visible = dimension.IsVisible;
-                        dimensionData.AllowEditing = dimension.IsAllowEditing;
+                        foreach (InvoiceDocDimensionsEntity dimensionItem in observableSavedDimensionList.Where(x => x.DocLineNo == i))
+                        {
+                            DimensionsEntity dimensionData = new DimensionsEntity();
+                            dimensionData.LineNo = dimensionItem.DimLineNo;
+                            dimensionData.ColNo = dimensionItem.DimColNo;
+                            dimensionData.Value = dimensionItem.Value;
+                            dimensionData.ColHeading = dimensionItem.DimColHeading;
+                            dimensionData.Visible = dimensionItem.IsVisible;
+                            dimensionData.AllowEditing = dimensionItem.IsAllowEditing;
 
-                        lineDimensionProfileEntity.ProfileItems.Add(dimensionData);
+                            lineDimensionProfileEntity.ProfileItems.Add(dimensionData);
+                        }
 
                         DimensionsList.Add(lineDimensionProfileEntity);
                     }
