@@ -34,7 +34,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 if ((_transactionType == ARSalesType.Order) || (_transactionType == ARSalesType.Invoice))
                 {
-                    if (string.IsNullOrEmpty(_existingSoNumber))
+                    if (!string.IsNullOrEmpty(_existingSoNumber))
                     {
                         try
                         {
@@ -154,7 +154,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             if (_isShowNotPickedWarning)
             {
-                if (MessageBox.Show(string.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Information) == DialogResult.No)
+                if (MessageBox.Show(string.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Information) == DialogResult.No)
                 {
                     await ClearForm(true, true);
                     return;
