@@ -137,9 +137,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                 try
                 {
                     if (isCourierLive)
-                        webServiceLive.submitWBH((WBHServiceLive.WBHInfo)setWBHInfo, ref responseData, ref responseCode);
+                        webServiceLive.submitWBH((WBHServiceLive.WBHInfo)setWBHInfo, ref responseCode, ref responseData);
                     else
-                        webService.submitWBH((WBHService.WBHInfo)setWBHInfo, ref responseData, ref responseCode);
+                        webService.submitWBH((WBHService.WBHInfo)setWBHInfo, ref responseCode, ref responseData);
                 }
                 catch (Exception ex)
                 {
@@ -162,7 +162,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 List<InvoiceDocParcelsEntity> invDocParcelsIDList = null;
                 
                 // Both codes are taken as an accepted header, and both allow the parcel details to
-                // be sent. Any other code leaves the method silently.
+                // be sent. Any other code ends in the connection-failed error.
                 if (responseCode == "0000" || responseCode == "0001")
                 {
                     int docIDCount = 0;
@@ -180,12 +180,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                     WBDServiceLive.WBDInfo[] webServiceLiveData = new WBDServiceLive.WBDInfo[docIDCount];
                     WBDService.WBDInfo[] webServiceData = new WBDService.WBDInfo[docIDCount];
 
-                    // Unlike the count above, only an order slip reaches the order list here. For
-                    // other non-invoice types the list stays null, and the method ends in the
-                    // "connection failed" error even when the count was nonzero.
+                    // As with the count above, any non-invoice type reads the order list here.
                     if(_transactionType == ARSalesType.InvoiceTransaction)
                         invDocParcelsIDList = invDocParcelsIDByDocID.Where(x => x.InvDocID == DocNumber).ToList();
-                    else if(_transactionType == ARSalesType.OrderSlipTransaction)
+                    else
                         invDocParcelsIDList = ordDocParcelsIDByDocID.Where(x => x.OrdDocID == DocNumber).ToList();
 
                     int i = 0;
@@ -227,12 +225,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                             if (isCourierLive)
                             {
                                 WBDServiceLive.SetWBD webServiceWBD = new WBDServiceLive.SetWBD();
-                                webServiceWBD.submitWBD(webServiceLiveData, ref responseDataWBD, ref responseCodeWBD);
+                                webServiceWBD.submitWBD(webServiceLiveData, ref responseCodeWBD, ref responseDataWBD);
                             }
                             else
                             {
                                 WBDService.SetWBD webServiceWBD = new WBDService.SetWBD();
-                                webServiceWBD.submitWBD(webServiceData, ref responseDataWBD, ref responseCodeWBD);
+                                webServiceWBD.submitWBD(webServiceData, ref responseCodeWBD, ref responseDataWBD);
                             }
 
                             _isFlagAdjustingInv = false;
@@ -252,10 +250,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             else { throw ex; }
                         }
 
-                        // This checks the header response code and ignores responseCodeWBD. A
-                        // header code of 0001 therefore reports failure even after the parcel
-                        // details were sent.
-                        if (responseCode == "0000")
+                        // Success is judged from the parcel-detail response code.
+                        if (responseCodeWBD == "0000")
                         {
                             bool isOrder = false;
 
@@ -286,6 +282,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     else
                         throw new InvalidUserOperationException(ExceptionMessage.ConnectionFailedToDawnWing);
                 }
+                else
+                    throw new InvalidUserOperationException(ExceptionMessage.ConnectionFailedToDawnWing);
             }
             catch (Exception exception)
             {
