@@ -245,7 +245,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 IsMenuStrip1Enabled = true;
                 IsToolStrip1Enabled = true;
                 IsCompanyEnabled = true;
-                if (IsToolPaymentVisible) IsToolPaymentEnabled = false;
+                if (IsToolPaymentVisible) IsToolPaymentEnabled = true;
             }
         }
 
@@ -868,7 +868,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     serial.OldLastStatus = 0;
                                     serial.OldSerialLotType = 0;
                                     serial.OldLineNumber = 0;
-                                    requiredQty = requiredQty + serial.OldQuantity;
+                                    requiredQty = requiredQty + serial.Quantity;
                                 }
                                 // don't do this is required changes in QTY
                                 if (requiredQty != SalesEntities.ElementAt(row).Qty)
