@@ -48,7 +48,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         if (ReferenceProcessDocsSales == ProcessingEnum.Convert || ReferenceProcessDocsSales == ProcessingEnum.Copy)
                         {
                             SalesEntity salesEntity = SalesEntities.ElementAt(row);
-                            if (!string.IsNullOrEmpty(typeof(SalesEntity).GetProperties().Where(p => p.Name == FieldName).FirstOrDefault().GetValue(salesEntity).ToString()) && IsGridInvExists)
+                            if (!string.IsNullOrEmpty(typeof(SalesEntity).GetProperties().Where(p => p.Name == FieldName).FirstOrDefault().GetValue(salesEntity)?.ToString()) && IsGridInvExists)
                             {
                                 IsGridInvExists = false;
                                 return;
