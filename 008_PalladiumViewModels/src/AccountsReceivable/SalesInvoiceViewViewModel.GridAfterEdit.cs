@@ -1206,6 +1206,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         {
                             if (EventOpenAuthorization != null)
                             {
+                                _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.AP);
                                 _authorizationViewModel.WindowTitle = "Line Discount " + _authorizationViewModel.WindowTitle;
                                 _authorizationViewModel.UserList =
                                     new ObservableCollection<UserEntity>((await _commonAccessDB.GetARUsers())
@@ -1225,6 +1226,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                         break;
                                     MessageBox.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                                    _authorizationViewModel.Password = null;
                                 }
                                 AuthorizeTrackingEntity authorizeTrackingEntity =
                                     new AuthorizeTrackingEntity();
@@ -1423,6 +1425,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 {
                                     if (EventOpenAuthorization != null)
                                     {
+                                        _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.AP);
                                         _authorizationViewModel.WindowTitle = "Margin % " + _authorizationViewModel.WindowTitle;
                                         _authorizationViewModel.UserList =
                                             new ObservableCollection<UserEntity>((await _commonAccessDB.GetARUsers()).Where(a => a.IsAdmin == true || a.InvCatMarginApproval == true));
@@ -1547,6 +1550,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         {
                             if (EventOpenAuthorization != null)
                             {
+                                _authorizationViewModel = new AuthorizationViewModel(AuthorizationType.AP);
                                 _authorizationViewModel.WindowTitle = "Amount " + _authorizationViewModel.WindowTitle;
                                 _authorizationViewModel.UserList =
                                     new ObservableCollection<UserEntity>((await _commonAccessDB.GetARUsers())
