@@ -550,7 +550,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         // Delivery cost lines added before processing are removed, so the grid
                         // matches what the user entered and a retry does not add them twice.
-                        CommonFunctions.RemoveDeliveryCostLines(SalesEntities.ToList(), false);
+                        var remainingLines = SalesEntities.ToList();
+                        CommonFunctions.RemoveDeliveryCostLines(remainingLines, false);
+                        foreach (var removedLine in SalesEntities.Except(remainingLines).ToList())
+                        {
+                            SalesEntities.Remove(removedLine);
+                        }
                         // This restores the grid's new-row state after the failed save.
                         ValidateGridAddNewIfNeeded(false);
                         if (ex != null)
