@@ -34,7 +34,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         var _taxExemptions = new clTaxExemptions();
                         var _detailLine = new List<string>(await _commonAccessDB.GetTaxInvName(item.Number));
-                        _taxExemptions.Add(_detailLine.ToString());
+                        foreach (var _name in _detailLine) _taxExemptions.Add(_name);
 
                         var _tax = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref _taxExemptions);
 
@@ -93,7 +93,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         var _taxExemptions = new clTaxExemptions();
                         var _detailLine = new List<string>(await _commonAccessDB.GetTaxInvName(SalesEntities[item].Number));
-                        _taxExemptions.Add(_detailLine.ToString());
+                        foreach (var _name in _detailLine) _taxExemptions.Add(_name);
 
                         var _tax = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref _taxExemptions);
 
