@@ -227,8 +227,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                                 isAuthorizationRequired = false;
                                                                 break;
                                                             }
-                                                            _authorizationViewModel.AuthorizationReasonList.Clear();
-                                                            _authorizationViewModel.AuthorizationReasonList.Add(a.UserName);
+                                                            _authorizationViewModel.UserList.Clear();
+                                                            _authorizationViewModel.UserList.Add(a);
                                                             break;
                                                         }
                                                     }
@@ -304,10 +304,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                 (from a in new List<UserEntity>(allUsers) where a.IsAdmin || a.ARCreditBlockSO select a));
 
                                                 bool isAuthorizationRequired = true;
-                                                // Unlike the branch above, this one narrows the user
-                                                // list to the current user rather than the reason
-                                                // list. AuthorizationReasonList is read here without
-                                                // a null check.
+                                                // As in the branch above, the user list is narrowed
+                                                // to the current user. AuthorizationReasonList is
+                                                // read here without a null check.
                                                 foreach (var a in _authorizationViewModel.UserList)
                                                 {
                                                     if (string.Compare(CommonProperties.PL_oCurrentUser.UserName, a.UserName) == 0)
@@ -613,6 +612,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                                                 }
                                                                                 System.Windows.Forms.MessageBox.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                                                                 _authorizationViewModel.Password = null;
+                                                                                authUserName = string.Empty;
                                                                             }
                                                                         }
                                                                     }
@@ -970,7 +970,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
             // Parcel details are stored only if the document is still a sales order. A converted
             // quote skips this step, and so do lay-bys.
-            if (_transactionType == ARSalesType.SalesOrders && SelectedDeliveryMethod != null)
+            if (_transactionType == ARSalesType.SalesOrders && !isPutSalesQuoteFlag && SelectedDeliveryMethod != null)
             {
                 DeliveryMethodsEntity selectedCourier = await _salesDB.GetEnvironmentSetting(SelectedDeliveryMethod);
 
