@@ -302,7 +302,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // CreditNote. Text with no dash is compared whole, and an unlisted prefix keeps
                 // the salesType passed in. DeliveryAdvice has no prefix here, so it only comes
                 // from salesType.
-                switch (DocNumber1.Split('-')[0])
+                switch (DocNumber1?.Split('-')[0])
                 {
                     case "CN":
                         _transactionType = ARSalesType.CreditNote;
@@ -671,6 +671,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             catch
             {
+                throw;
             }
         }
         #endregion
