@@ -33,6 +33,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         public async void LoadDocument(string docNumber, int module, int revisionNumber)
         {
             bool isActivateProcessingDoc = false;
+            try
+            {
 
             // Loads the stored header rows for this document, module and revision number. If
             // nothing comes back, every header field, line and total keeps its earlier value.
@@ -130,7 +132,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // rounded.
                 decimal TotQty = new Decimal();
 
-                var results = await _commonAccessDB.GetInvoiceDocREVDTSales(DocNumber, Module, revisionNumber);
+                var results = await _commonAccessDB.GetInvoiceDocREVDTSales(docNumber, module, revisionNumber);
                 SalesEntities = new ObservableCollection<SalesEntity>(results);
                 if (SalesEntities != null && SalesEntities.Count > 0)
                 {
@@ -172,6 +174,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                 // lines.
                 CalcMarginTotals();
 
+            }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
             }
         }
 
@@ -324,7 +331,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 IsFileFormsSetupEnabled = CommonProperties.PL_oCurrentUser.CompanySetup;
                 IsStatsPanelShow = CommonProperties.PL_oCurrentUser.ARShowStatsOnDocs;
                 IsChangeDocInfoVisible = CommonProperties.PL_oCurrentUser.ARChangeDocInfo;
-                IsRepairVisible = false;
+                IsRepairVisible = _transactionType == ARSalesType.CreditRequest;
                 // The margin column and margin total are shown or hidden together, based on the
                 // user's right to view margin percentages.
                 if (CommonProperties.PL_oCurrentUser.ARViewMarginPercentage == true)
