@@ -25,12 +25,12 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// </summary>
         public async System.Threading.Tasks.Task CheckContainer(bool isContainer, bool isEdit = false, int row = 0, bool isProcessOnFly = false)
         {
+            // Reentrancy guard: GridAfterEdit calls made while adding rows can trigger this
+            // method again, and the Busy tag makes those calls return at once. That return
+            // happens before the try block, so only the run that set the tag clears it.
+            if (CheckContainerTag == "Busy") return;
             try
             {
-                // Reentrancy guard: GridAfterEdit calls made while adding rows can trigger this
-                // method again, and the Busy tag makes those calls return at once. The finally
-                // block always clears it, even after the early returns below.
-                if (CheckContainerTag == "Busy") return;
                 if (EventOpenInvItemContainers != null)
                 {
                     List<InvItemContainersEntity> ContainerList = new List<InvItemContainersEntity>();
@@ -133,11 +133,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                                 if (containerQty > 0)
                                                 {
-                                                    // The same instance is added again below once its
-                                                    // fields are set; the grouping later sums
-                                                    // ContainerItems per key, so each computed count is
-                                                    // counted twice in the total.
-                                                    ContainerList.Add(container);
+                                                    // The instance is added once its fields are set;
+                                                    // the grouping later sums ContainerItems per key.
                                                     container.ItemNumber = containerItem.ItemNumber;
                                                     container.LocationDesc = containerItem.LocationDesc;
                                                     container.Description = containerItem.Description;
@@ -258,9 +255,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 SalesEntities[newRow].Location = cont.LocationName;
                                 GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Location), newRow);
 
-                                // The row quantity is set to the container capacity, not to the
-                                // computed container count.
-                                SalesEntities[newRow].Qty = cont.Quantity;
+                                // The row quantity is set to the computed container count.
+                                SalesEntities[newRow].Qty = cont.ContainerItems;
                                 GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), newRow);
 
                                 SalesEntities[newRow].IsContainerItem = true;
