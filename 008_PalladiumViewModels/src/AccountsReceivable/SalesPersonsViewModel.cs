@@ -292,15 +292,14 @@ namespace Palladium.ViewModels.AccountsReceivable
             set { _skypeEnabled = value; RaisePropertyChanged(() => SkypeEnabled); }
         }
         /// <summary>
-        /// The getter ignores the stored field and returns whether SalesPersonName is non-empty.
-        /// Values assigned through the setter, including by ControlValidation, only raise change
-        /// notification.
+        /// The getter returns true only when SalesPersonName is non-empty and the stored field,
+        /// which ControlValidation sets, is true.
         /// </summary>
         public bool IsOKButtonEnabled
         {
             get
             {
-                if (SalesPersonName == null || SalesPersonName == string.Empty)
+                if (SalesPersonName == null || SalesPersonName == string.Empty || !_isOKButtonEnabled)
                 {
                     return false;
                 }
@@ -1261,6 +1260,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 {
                                     IsInactiveChecked = true;
                                 }
+                                else
+                                {
+                                    IsInactiveChecked = false;
+                                }
                                 SelectedCountry = salesPersonEntity.Country;
                                 SalesPersonImg = salesPersonEntity.Picture;
                                 if (SalesPersonImg != null && SalesPersonImg.Length > 0)
@@ -1279,6 +1282,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
 
                         salesPersonsTEntity = new SalesPersonsTEntity();
+                        IsTargetsChecked = IsTargetsCheckedVisible = false;
+                        Budget1 = Budget2 = Budget3 = Budget4 = Budget5 = Budget6 = Budget7 = Budget8 = Budget9 = Budget10 = Budget11 = Budget12 = 0;
                         try
                         {
                             salesPersonsTEntity = await _salesPersonsDB.GetSalesPersonTargetDetails(salesPersonName);
@@ -1441,9 +1446,9 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 try
                 {
-                    // SetSalesPersonData is async void and is not awaited, so the country-code
-                    // lookup inside it may still be pending when the insert below runs.
-                    SetSalesPersonData();
+                    // The form data, including the country-code lookup, is filled in before the
+                    // insert below runs.
+                    await FillSalesPersonData();
 
                     if (IsTargetsChecked)
                     {
@@ -1481,11 +1486,15 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // the form, so rows keyed by name can follow a rename.
                     await _salesPersonsDB.UpdateTableInEditMode(SelectedSalesPerson != null ? SelectedSalesPerson.SalesName : string.Empty, SalesPersonName);
 
-                    SetSalesPersonData();
+                    await FillSalesPersonData();
 
                     if (IsTargetsChecked)
                     {
                         InsertSalesPersonTarget();
+                    }
+                    else
+                    {
+                        salesPersonsTEntity = null;
                     }
 
                     AddFileToTable();
@@ -1518,6 +1527,11 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// holds the loaded person's ID when editing and a new Guid when adding.
         /// </summary>
         public async void SetSalesPersonData()
+        {
+            await FillSalesPersonData();
+        }
+
+        private async System.Threading.Tasks.Task FillSalesPersonData()
         {
             try
             {
@@ -1592,8 +1606,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         /// <summary>
         /// Builds the target entity from the twelve budgets. It is called only when targets are
-        /// checked; otherwise salesPersonsTEntity keeps whatever value it held before, which is
-        /// null after ClearForm.
+        /// checked; otherwise salesPersonsTEntity is left null.
         /// </summary>
         public void InsertSalesPersonTarget()
         {
@@ -2076,6 +2089,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
 
             salesPersonsTEntity = null;
+            SalesPersonImg = null;
             SalesPersonImgToBind = null;
         }
 
