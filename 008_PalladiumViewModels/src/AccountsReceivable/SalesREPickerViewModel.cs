@@ -234,7 +234,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 // Both lists are cleared before the await, so the grid is briefly empty while the
                 // data loads.
-                this.REEntriesEntities.Clear();
+                this.REEntriesEntities = new ObservableCollection<SalesREEntity>();
                 this.REEntriesEntitiesCopy.Clear();
                 ObservableCollection<SalesREEntity> list =
                     new ObservableCollection<SalesREEntity>(await this._salesREDB.GetSalesRecurringData());
@@ -297,16 +297,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                     if (string.IsNullOrEmpty(this.NameText) || string.IsNullOrWhiteSpace(this.NameText))
                     {
                         this.CloseSalesREPicker(false);
-                    }
-                    else
-                    {
-                        this.CloseSalesREPicker(isOk);
+                        return;
                     }
 
-                    // This duplicate check runs only after the close event has already fired, so a
-                    // No answer cannot keep the window open or stop the caller. The name
-                    // comparison ignores case and only checks the currently filtered rows.
-                    foreach (var listItem in this.REEntriesEntities)
+                    // This duplicate check runs before the close event fires, so a No answer keeps
+                    // the window open. The name comparison ignores case and checks all loaded rows.
+                    foreach (var listItem in this.REEntriesEntitiesCopy)
                     {
                         if (string.Compare(listItem.RecurringName, this.NameText, true) == 0)
                         {
@@ -318,6 +314,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                         }
                     }
+
+                    this.CloseSalesREPicker(isOk);
                 }
             }
             else
