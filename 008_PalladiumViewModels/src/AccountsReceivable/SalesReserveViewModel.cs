@@ -35,6 +35,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         private bool _isReadonlyNameText;
         private bool _isEnabledReserveButton;
         private string _cancelButtonText;
+        private bool _isReserving;
 
         #region Properties
         public bool IsCheckedInvoice
@@ -160,11 +161,17 @@ namespace Palladium.ViewModels.AccountsReceivable
         #region methods
 
         /// <summary>
-        /// Runs again on each click until a reservation succeeds, since the Reserve button is only
-        /// disabled afterwards.
+        /// Runs again on each click until a reservation succeeds; clicks made while a reservation
+        /// is still in progress are ignored.
         /// </summary>
         private async void ReserveClick()
         {
+            if (this._isReserving)
+            {
+                return;
+            }
+
+            this._isReserving = true;
             // Reset first so a failed fetch leaves zeros rather than the numbers from an earlier
             // attempt.
             this.NextInvoiceNumber = 0;
@@ -257,6 +264,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             {
                 // The number shown is cleared on failure so an unsaved number is not displayed.
                 this.DocumentNumberText = string.Empty;
+                this._isReserving = false;
                 ErrorDialog.ShowDialog(exception, false);
             }
         }
