@@ -221,7 +221,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Number), currIdx);
                                         this.SalesEntities[currIdx].Location = invItemContainersEntity.LocationName;
                                         GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Location), currIdx);
-                                        this.SalesEntities[currIdx].Qty = invItemContainersEntity.Quantity;
+                                        this.SalesEntities[currIdx].Qty = invItemContainersEntity.ContainerItems;
                                         GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), currIdx);
                                         this.SalesEntities[currIdx].IsContainerItem = true;
                                         this.SalesEntities[currIdx].ContainerItemGUID = invItemContainersEntity.IdGuid;
