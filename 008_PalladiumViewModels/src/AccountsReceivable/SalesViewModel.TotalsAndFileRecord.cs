@@ -343,11 +343,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
                         else
                         {
-                            // decUnitMarg is not set from the line on this path. It scales
-                            // whatever the previous line left in it, and it starts at 0, so lines
-                            // without a tax object add exchange-adjusted carry-over rather than
-                            // their own amount.
-                            decUnitMarg = decUnitMarg * ExchangeValue;
+                            // On this path the line amount is converted with the exchange value.
+                            decUnitMarg = SalesEntities.ElementAt(i).Amount * ExchangeValue;
                         }
                         decCost = SalesEntities.ElementAt(i).Cost;
                         decQty = Math.Abs(SalesEntities.ElementAt(i).Qty);
@@ -550,9 +547,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
                     }
                 }
-                // This call is not awaited. The totals can still be settling while the checks
-                // below read Total and SubTotal.
-                CalcTotals(false);
+                // The totals are settled before the checks below read Total and SubTotal.
+                await CalcTotals(false);
 
                 if (_isInCRRecord)
                 {
@@ -802,11 +798,12 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                 SelectedFieldDataList[intIndex - 1] = detail.ControlValue;
 
-                                // Every returned value is converted to a date and checked against
-                                // the optional date range. A value that cannot be parsed as a date
-                                // throws, and that exception is caught in FileRecord.
-                                if ((Convert.ToDateTime(detail.ControlValue) < MinOptionalDate) ||
-                                    (Convert.ToDateTime(detail.ControlValue) > MaxOptionalDate))
+                                // Values of the date fields are converted to a date and checked
+                                // against the optional date range. A date value that cannot be
+                                // parsed throws, and that exception is caught in FileRecord.
+                                if ((intIndex - 1 == 12 || intIndex - 1 == 13) &&
+                                    ((Convert.ToDateTime(detail.ControlValue) < MinOptionalDate) ||
+                                    (Convert.ToDateTime(detail.ControlValue) > MaxOptionalDate)))
                                 {
                                     detail.ControlValue = null;
                                     return false;
