@@ -266,9 +266,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                             var userLogged = string.Empty;
                             var isAuthorizedByCurrentUser = false;
                             // Only admins and users with the credit block right are offered as
-                            // authorisers. Locked-out users are not filtered here, unlike in the
+                            // authorisers. Locked-out users are left out, as in the
                             // credit limit check.
-                            foreach (UserEntity userEntity in userList.Where(u => u.IsAdmin || u.ARCreditBlockSI))
+                            foreach (UserEntity userEntity in userList.Where(u => (u.IsAdmin || u.ARCreditBlockSI) && !u.IsLockedOut))
                             {
                                 _authorizationViewModel.UserList.Add(userEntity);
                                 if (string.Compare(CommonProperties.PL_oCurrentUser.UserName, userEntity.UserName) == 0)
