@@ -631,7 +631,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 DiscountPercent = orderDocDAEntity.DiscPerc;
 
-                _isDiscountSetOnCust = true;
+                _isDiscountSetOnCust = false;
+                _overAllDisc = orderDocDAEntity.DiscPerc;
             }
             else
             {
