@@ -33,7 +33,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         #region Private functions for DA Conversion
         /// <summary>
         /// Copies one DA detail row into the sale. A delivery cost row becomes a DeliveryCostList
-        /// entry. Any other row becomes a new grid line at position index with RowId index + 1.
+        /// entry. Any other row is appended as a new grid line with RowId one more than its position.
         /// Exceptions are rethrown to the caller.
         /// </summary>
         private void FillGetOrderDocDADTEntities(OrderDocDADTEntity orderDocDADTEntities, bool isMultipleConversion, int index)
@@ -99,12 +99,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                         }
                     }
-                    // The new line is read back through SalesEntities[index], so index has to
-                    // equal the position the line was just added at. Delivery cost rows never add
+                    // The new line is read back through SalesEntities[index], so index is set to
+                    // the position the line was just added at. Delivery cost rows never add
                     // a line here.
                     SalesEntity sales = new SalesEntity();
                     SalesEntities.Add(sales);
                     sales = new SalesEntity();
+                    index = SalesEntities.Count - 1;
                     sales = SalesEntities[index];
                     sales.LineNumber = orderDocDADTEntities.LineNo;
                     sales.Number = orderDocDADTEntities.PartNumber;
@@ -261,17 +262,19 @@ namespace Palladium.ViewModels.AccountsReceivable
                         FillGetOrderDocDADTEntities(orderDocDADTEntities[i], false, i);
                         // This call is not awaited, so a line's serial data is attached whenever
                         // its query completes, which may be after the steps below have run.
-                        GetOrderDocDADTSerialEntityData(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo, i);
+                        if (!orderDocDADTEntities[i].IsDelCost)
+                            GetOrderDocDADTSerialEntityData(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo, SalesEntities.Count - 1);
                     }
                 }
                 DimensionsList = new List<LineDimensionProfileEntity>();
                 DimensionsList.Clear();
                 GetImageCount();
-                // Each call loads the dimension rows of the DA and matches them to grid lines by
+                // One call loads all dimension rows of the DA and matches them to grid lines by
                 // zero-based position.
                 for (int i = 0; i < orderDocDADTEntities.Count; i++)
                 {
                     GetDimensionsList(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo);
+                    break;
                 }
                 // Bin quantities are read once for all lines and then filtered per line and bin.
                 List<OrderDocDADTBinEntity> qtyfrombin = new List<OrderDocDADTBinEntity>(await _salesDB.GetQtyFromBin());
@@ -403,6 +406,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <param name="i">line number of the salesentity</param>
         private async void GetOrderDocDADTSerialEntityData(string OrdDADocID, int LineNo, int i)
         {
+            try
+            {
             ObservableCollection<OrderDocDADTSerialEntity> orderDocDADTSerialEntities = new ObservableCollection<OrderDocDADTSerialEntity>(await _salesDB.GetOrderDocDADTSerialData(OrdDADocID));
             if (orderDocDADTSerialEntities != null && orderDocDADTSerialEntities.Count > 0)
             {
@@ -469,6 +474,11 @@ namespace Palladium.ViewModels.AccountsReceivable
                     }
                 }
             }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
         /// <summary>
         /// to get the dimension list of the DA
@@ -530,26 +540,31 @@ namespace Palladium.ViewModels.AccountsReceivable
                     return;
                 FillGetOrderDocDAData(orderDocDAEntity);
 
-                DimensionsList = null;
-                bool isDelCostAlreadyAdded = false;
+                DimensionsList = new List<LineDimensionProfileEntity>();
+                string delCostDA = string.Empty;
                 if (orderDocDADTEntities != null && orderDocDADTEntities.Count > 0)
                 {
                     SalesEntities = new ObservableCollection<SalesEntity>();
                     for (int i = 0; i < orderDocDADTEntities.Count; i++)
                     {
-                        if ((!orderDocDADTEntities[i].IsDelCost) || (orderDocDADTEntities[i].IsDelCost && !isDelCostAlreadyAdded))
+                        // Delivery costs are taken only from the first DA that has them.
+                        if (!orderDocDADTEntities[i].IsDelCost || delCostDA == string.Empty || delCostDA == orderDocDADTEntities[i].OrdDADocID)
                         {
                             FillGetOrderDocDADTEntities(orderDocDADTEntities[i], isMultipleConversion: true, index: i);
-                            GetOrderDocDADTSerialEntityData(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo, i);
+                            if (orderDocDADTEntities[i].IsDelCost)
+                                delCostDA = orderDocDADTEntities[i].OrdDADocID;
+                            else
+                                GetOrderDocDADTSerialEntityData(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo, SalesEntities.Count - 1);
                         }
                     }
-                    for (int i = 0; i < orderDocDADTEntities.Count; i++)
+                    // One call per DA: each call loads all dimension rows of that DA.
+                    foreach (string daDocID in orderDocDADTEntities.Select(x => x.OrdDADocID).Distinct())
                     {
-                        GetDimensionsList(orderDocDADTEntities[i].OrdDADocID, orderDocDADTEntities[i].LineNo);
+                        GetDimensionsList(daDocID, 0);
                     }
                 }
-                // This loop runs over the DA rows, so it expects one grid line per row.
-                for (int i = 0; i < orderDocDADTEntities.Count; i++)
+                // This loop runs over the grid lines.
+                for (int i = 0; i < SalesEntities.Count; i++)
                 {
                     if (SalesEntities[i].Type != 5)
                     {
@@ -577,7 +592,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         for (int a = 0; a < binlocation.Length; a++)
                         {
                             decimal binqty = qtyfrombin
-                                                .Where(x => x.OrdDADocID == orderDocDADTEntities[i].OrdDADocID && x.LineNo == orderDocDADTEntities[i].LineNo && x.BinID == Convert.ToInt64(binId[a]))
+                                                .Where(x => x.OrdDADocID == SalesEntities[i].DADocNum && x.LineNo == SalesEntities[i].LineNumber && x.BinID == Convert.ToInt64(binId[a]))
                                                 .Select(x => x.Qty).FirstOrDefault();
                             UpdateBinQtyAssignList(i, SalesEntities[i].Number, binlocation[a], binqty, Convert.ToInt64(binId[a]));
                         }
@@ -585,7 +600,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     else
                     {
                         decimal binqty = qtyfrombin
-                                           .Where(x => x.OrdDADocID == orderDocDADTEntities[i].OrdDADocID && x.LineNo == orderDocDADTEntities[i].LineNo && x.BinID == Convert.ToInt64(getbinid))
+                                           .Where(x => x.OrdDADocID == SalesEntities[i].DADocNum && x.LineNo == SalesEntities[i].LineNumber && x.BinID == Convert.ToInt64(getbinid))
                                            .Select(x => x.Qty).FirstOrDefault();
                         UpdateBinQtyAssignList(i, SalesEntities[i].Number, getbinlocation, binqty, Convert.ToInt64(getbinid));
                     }
