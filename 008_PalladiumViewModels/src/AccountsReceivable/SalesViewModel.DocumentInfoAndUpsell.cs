@@ -77,9 +77,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     refChange.SalesPersonTag = refChange.SelectedSalesPerson;
                 }
 
-                // When both a list and a current person exist, the selection is replaced by the
-                // tag, so it becomes null if no line is selected.
-                if (refChange.SalesPersonList != null && SelectedSalesPerson != null)
+                // When both a list and a current person exist and a line is selected, the
+                // selection is replaced by the tag.
+                if (refChange.SalesPersonList != null && SelectedSalesPerson != null && SelectedSalesItem != null)
                 {
                     refChange.SelectedSalesPerson = refChange.SalesPersonTag;
                 }
@@ -285,8 +285,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 // This runs while OptionalField0 to 11 still hold the form's values. Only values
                 // missing from the lists are stored.
-                SaveOptionalFieldsAutoComplete();
-                LoadOptionalFieldsAutoComplete();
+                await _salesDB.SaveOptionalFieldsAutoComplete(GetOptionalFieldsValue());
+                await LoadOptionalFieldsAutoComplete();
                 // The autocomplete lists have just been saved and reloaded. Each text field keeps
                 // its value only if it now appears in its list, otherwise it becomes null. If a
                 // list is null, that field is cleared.
