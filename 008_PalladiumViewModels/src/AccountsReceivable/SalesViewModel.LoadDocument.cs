@@ -847,7 +847,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 Discount = !isForeign ? item.LineDiscAmt : item.LineDiscAmtF,
                                 IsDiscountTAX = false,
                                 ProjectName = item.ProjNumber,
-                                StockQty = item.Qty,
+                                StockQty = item.StockQty,
                                 StockUnit = Convert.ToString(item.SellFromStock),
                                 OrigSOQtyStock = item.StockQty,
                                 RemainOnSO = item.StockQtyRemain,
