@@ -34,6 +34,10 @@ namespace Palladium.ViewModels.AccountsReceivable
 
         #region Private Methods
 
+        private int _mulSOSQDocCount = -1;
+        private List<string> _mulSOSQNumbers = new List<string>();
+        private string _mulSOSQTemporaryNumber = string.Empty;
+
         /// <summary>
         /// Takes the comma-separated, quote-stripped document list held in _existingSOSQNumber and
         /// works through it one document per call, using docCount as the position in that list.
@@ -42,19 +46,22 @@ namespace Palladium.ViewModels.AccountsReceivable
             bool isFromMulSOSQsForConversion = false,
             bool isAssign = false)
         {
-            string temporarySOSQNumber = string.Empty;
-            int docCount = -1;
+            string temporarySOSQNumber = _mulSOSQTemporaryNumber;
+            int docCount = _mulSOSQDocCount;
             var soSQNumbersList = new List<string>();
-            List<string> soSQNumbers = new List<string>();
+            List<string> soSQNumbers = _mulSOSQNumbers;
 
-            if (soSQNumbers != null && soSQNumbers.Count > 0)
+            if (soSQNumbers == null || soSQNumbers.Count == 0)
             {
                 soSQNumbersList.AddRange(_existingSOSQNumber.Replace("'", "").Split(','));
                 soSQNumbers = new List<string>(soSQNumbersList);
                 temporarySOSQNumber = _existingSOSQNumber;
+                _mulSOSQNumbers = soSQNumbers;
+                _mulSOSQTemporaryNumber = temporarySOSQNumber;
             }
 
             docCount = docCount + 1;
+            _mulSOSQDocCount = docCount;
             if (docCount == soSQNumbers.Count)
             {
                 _existingSOSQNumber = temporarySOSQNumber;
@@ -65,7 +72,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             _existingSOSQNumber = soSQNumbers[docCount];
 
             // Numbers containing "QU" are quotes; they re-enter this method with the same
-            // conversion flag before the pick-ticket load for the current document runs.
+            // conversion flag to move to the next document, and no pick-ticket load runs for them.
             if (_existingSOSQNumber.Contains("QU"))
             {
                 if (isFromMulSOSQsForConversion)
@@ -76,6 +83,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     LastDocNumber_PickTickets_ShowResult(false, false);
                 }
+                return;
             }
 
             CallForPickTicketsForMulSOSQDocs(soSQNumbers, isFromMulSOSQsForConversion, isAssign);
@@ -136,8 +144,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                     if (SalesEntities[currentRow].Number == null)
                     {
                         SalesEntities.Remove(SalesEntities[currentRow]);
+                        rowCount = rowCount - 1;
                     }
-                    currentRow = currentRow + 1;
+                    else
+                    {
+                        currentRow = currentRow + 1;
+                    }
                 }
             }
 
@@ -342,10 +354,17 @@ namespace Palladium.ViewModels.AccountsReceivable
                 {
                     LastDocNumber_PickTickets_ShowResult(false, false);
                 }
-                SNLotCancelled_PaymentTerm(isFromMulSOSQsForConversion, isAssign);
+                else
+                {
+                    SNLotCancelled_PaymentTerm(isFromMulSOSQsForConversion, isAssign);
+                }
             }
             catch (Exception ex)
             {
+                // A failed document ends the walk, so the next conversion starts its list afresh.
+                _mulSOSQDocCount = -1;
+                _mulSOSQNumbers = new List<string>();
+                _mulSOSQTemporaryNumber = string.Empty;
                 ErrorDialog.ShowDialog(ex);
             }
         }
@@ -359,6 +378,9 @@ namespace Palladium.ViewModels.AccountsReceivable
             bool isAssign = false)
         {
             _isSNLotCancelled = false;
+            _mulSOSQDocCount = -1;
+            _mulSOSQNumbers = new List<string>();
+            _mulSOSQTemporaryNumber = string.Empty;
             // Passing 0 asks for the next number rather than a specific existing one.
             DocNumber = await GetNextDocNumber(Int64.Parse("0"));
             GetNextDocNumberAndPaymentTerm(_delMethodForMulSOSQDoc, isFromMulSOSQsForConversion, isAssign);
