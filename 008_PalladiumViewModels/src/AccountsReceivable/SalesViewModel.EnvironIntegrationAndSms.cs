@@ -124,8 +124,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         setWBHInfo.GetType().GetProperty("ReceiverAdd1").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr1);
                         setWBHInfo.GetType().GetProperty("ReceiverAdd2").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr2);
-                        setWBHInfo.GetType().GetProperty("ReceiverAdd3").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr4);
-                        setWBHInfo.GetType().GetProperty("ReceiverAdd4").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr3);
+                        setWBHInfo.GetType().GetProperty("ReceiverAdd3").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr3);
+                        setWBHInfo.GetType().GetProperty("ReceiverAdd4").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr4);
                         setWBHInfo.GetType().GetProperty("ReceiverAdd5").SetValue(setWBHInfo, invoiceDocParcelsList.ReceiverAddr5);
                         setWBHInfo.GetType().GetProperty("ReceiverContactPerson").SetValue(setWBHInfo, specificCustomer.CustomerDesc);
                         setWBHInfo.GetType().GetProperty("ReceiverCell").SetValue(setWBHInfo, specificCustomer.Phone);
