@@ -213,7 +213,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                             SalesEntities[rowCount].IsVisible = false;
                                             SalesEntities[rowCount] = new SalesEntity();
                                             SelectedSalesItem = SalesEntities[rowCount];
-                                            SalesEntities.ElementAt(rowCount).Number = item.PartNumber;
+                                            SalesEntities.ElementAt(rowCount).Number = partNumber;
                                             SalesEntities.ElementAt(rowCount).Qty = 1;
                                             ValidateGridAddNewIfNeeded(false, false, false, true);
                                             GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Number), rowCount, false, false, false, false, false, false, false, false);
@@ -221,7 +221,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                             // charge, whichever is higher. For example, a cost of
                                             // 8 with a minimum of 15 gives 15.
                                             SalesEntities.ElementAt(rowCount).Price = deliveryCost > minCharge ? deliveryCost : minCharge;
-                                            SalesEntities.ElementAt(rowCount).TaxCode = item.TaxCode;
+                                            SalesEntities.ElementAt(rowCount).TaxCode = taxCode;
                                             SalesEntities.ElementAt(rowCount).IsCostDel = true;
                                             SalesEntities.ElementAt(rowCount).BillingMethod = billingMethod;
                                             GetAllBinItems(SalesEntities.ElementAt(rowCount).Number, SalesEntities.ElementAt(rowCount).Location, SalesEntities.ElementAt(rowCount).RowId, DocNumber);
