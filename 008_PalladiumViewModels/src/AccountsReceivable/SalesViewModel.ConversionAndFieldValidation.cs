@@ -299,9 +299,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                         //ADD NEW LINE DIMENSIONS LIST ITEM.
                         LineDimensionProfileEntity newDimsLine = new LineDimensionProfileEntity();
                         newDimsLine.DocGUID = SalesEntities.ElementAt(_rowLoadDimensions).DimensionGUID;
-                        // LineNo is the zero-based grid row and ColNo the column index. A cell
-                        // whose text is not a number makes Convert.ToDecimal throw, and the method
-                        // ends in the error dialog.
+                        // LineNo is the zero-based grid row and ColNo the column index. An empty
+                        // cell counts as zero; other text that is not a number makes
+                        // Convert.ToDecimal throw, and the method ends in the error dialog.
                         for (int row = 0; row < _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows.Count; row++)
                         {
                             for (int column = 0; column < _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns.Count; column++)
@@ -309,7 +309,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 DimensionsEntity dpiList = new DimensionsEntity();
                                 dpiList.LineNo = row;
                                 dpiList.ColNo = column;
-                                dpiList.Value = Convert.ToDecimal(_salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[row][column].ToString());
+                                string cellText = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Rows[row][column].ToString();
+                                dpiList.Value = string.IsNullOrWhiteSpace(cellText) ? 0 : Convert.ToDecimal(cellText);
                                 dpiList.ColHeading = _salesDimensionsPickerVM.SalesDimensionsDataTableEntities.Columns[column].Caption;
                                 newDimsLine.ProfileItems.Add(dpiList);
                             }
@@ -475,7 +476,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             if (receiverCell.Trim().Length == 0)
                             {
                                 isMandatoriFilled = true;
-                                strValidation = strValidation + "Phone Number";
+                                strValidation = strValidation + "Phone Number,";
                             }
 
                             // The trailing commas leave an empty last element, which the loop
@@ -782,8 +783,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     DeliveryCost = delCost;
                     vat += deliveryCostVATAmount;
-                    // Adds to whatever _vat already held rather than replacing it.
-                    _vat += vat;
+                    // Replaces whatever _vat already held.
+                    _vat = vat;
                     _total = subTotal + vat + delCost;
 
                     if (subTotal != 0)
