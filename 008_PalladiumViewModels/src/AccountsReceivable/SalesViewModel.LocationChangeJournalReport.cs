@@ -106,8 +106,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     }
                                     break;
                                 // Takes the moving average for the inventory level and falls back
-                                // to LRC only when that average is 0. It never compares the two,
-                                // so with LRC 9.00 and average 11.00 the cost is still 11.00.
+                                // to LRC only when that average is 0, like the other lookups of
+                                // this option. With LRC 9.00 and average 11.00 the cost is 11.00.
                                 case (int)GPCalcLPPEnum.LAvailable: // Lowest Available
                                     switch (DefaultOptions.GPCalcInvLevel)
                                     {
@@ -277,6 +277,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 		{
 			if (IsRecordEnabled)
 			{
+				try
+				{
 				// Temp data is kept only when both adjusting flags are set. If either one is
 				// false, the POD and SOO temp rows are deleted.
 				if (!IsAdjustingInv || !IsAdjusting)
@@ -294,6 +296,11 @@ namespace Palladium.ViewModels.AccountsReceivable
 					{
 						await _commonAccessDB.DocumentSearchAndDelete(_tempGuid);
 					}
+				}
+				}
+				catch (Exception ex)
+				{
+					ErrorDialog.ShowDialog(ex);
 				}
 			}
 		}
