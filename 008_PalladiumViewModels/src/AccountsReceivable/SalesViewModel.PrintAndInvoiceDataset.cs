@@ -55,8 +55,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// Prints the current document with the chosen form, then marks it printed. When
         /// IsDocumentFormChecked is set, it moves SelectedDocumentForm on and calls itself again,
-        /// so each form in DocumentFormList is printed in turn. Every exception is swallowed, so a
-        /// failure ends the run without a message.
+        /// so each form in DocumentFormList is printed in turn. A failure ends the run and the
+        /// error is shown to the user.
         /// </summary>
         public async void PrintGoto()
         {
@@ -339,17 +339,17 @@ namespace Palladium.ViewModels.AccountsReceivable
                 _isDocFormSystem = true;
                 if (IsDocumentFormChecked)
                 {
-                    // The cycle starts from _comboLoc. It toggles between null and the first list
-                    // entry, then prints again with that form.
+                    // The cycle starts from _comboLoc. It jumps to the first list entry, or to the
+                    // second when the start was the first, then prints again with that form.
                     if (SelectedDocumentForm == _comboLoc)
                     {
-                        if (SelectedDocumentForm == null)
+                        if (SelectedDocumentForm == DocumentFormList.FirstOrDefault())
                         {
-                            SelectedDocumentForm = DocumentFormList.FirstOrDefault();
+                            SelectedDocumentForm = DocumentFormList.ElementAt(1);
                         }
                         else
                         {
-                            SelectedDocumentForm = null;
+                            SelectedDocumentForm = DocumentFormList.FirstOrDefault();
                         }
                         PrintGoto();
                     }
@@ -364,15 +364,15 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
                         else
                         {
-                            // The next form is found by appending "1" to the current name, which
-                            // is string concatenation. _comboLoc is skipped so it is not printed
+                            // The next form is the following entry in DocumentFormList.
+                            // _comboLoc is skipped so it is not printed
                             // twice.
-                            SelectedDocumentForm = SelectedDocumentForm + 1;
+                            SelectedDocumentForm = DocumentFormList.ElementAt(DocumentFormList.IndexOf(SelectedDocumentForm) + 1);
                             if (SelectedDocumentForm == _comboLoc)
                             {
                                 if (SelectedDocumentForm != DocumentFormList.LastOrDefault())
                                 {
-                                    SelectedDocumentForm = SelectedDocumentForm + 1;
+                                    SelectedDocumentForm = DocumentFormList.ElementAt(DocumentFormList.IndexOf(SelectedDocumentForm) + 1);
                                 }
                                 else
                                 {
@@ -388,6 +388,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             }
             catch (Exception ex)
             {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -506,9 +507,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 sale["strCustDesc"] = _customerEntity.Description;
                 sale["strCountry"] = _customerEntity.Country;
                 sale["strTerm"] = _customerEntity.Term;
-                // A new row has DBNull in every column without a default, so this normally leaves
-                // intDept empty and the customer department is not copied.
-                if (sale["intDept"] == DBNull.Value)
+                // intDept is left empty when the customer has no department.
+                if ((object)_customerEntity.Department == null)
                 {
                     sale["intDept"] = DBNull.Value;
                 }
@@ -575,9 +575,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                 saleDesc["decTotalF"] = invoiceData.TotalF;
                 saleDesc["decExchange"] = invoiceData.Exchange;
                 saleDesc["strTerm"] = invoiceData.Term;
-                // As with the customer row, a new row's intDept is DBNull, so the invoice
-                // department is normally not copied.
-                if (saleDesc["intDept"] == DBNull.Value)
+                // As with the customer row, intDept is left empty when the invoice has no
+                // department.
+                if ((object)invoiceData.Dept == null)
                 {
                     saleDesc["intDept"] = DBNull.Value;
                 }
