@@ -914,8 +914,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     ExportReports.EncryptPDF(fileName, CustName);
 
-                    // The quote path reuses the order subjects. A quote number without a "CR"
-                    // prefix is sent as "Sales Order".
+                    // The quote path reuses the credit-request subject. A quote number without a
+                    // "CR" prefix is sent as "Quotation".
                     if (DocNumber.StartsWith("CR"))
                     {
                         await email.GetCompanyOptions();
@@ -924,7 +924,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     else
                     {
                         await email.GetCompanyOptions();
-                        email.SendMail(emailAddress, "Sales Order " + DocNumber + " from " + mSysVariables.PL_CurrentCompanyName, formsSets.ReceivablesEmailST, fileName, inventoryFilePaths, null);
+                        email.SendMail(emailAddress, "Quotation " + DocNumber + " from " + mSysVariables.PL_CurrentCompanyName, formsSets.ReceivablesEmailST, fileName, inventoryFilePaths, null);
                     }
 
                     try
@@ -939,13 +939,15 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                     }
 
-                    // Unlike the other paths, this update is not wrapped on its own. The empty
-                    // catch around the whole quote path hides every failure, including render and
-                    // send errors, without showing any message.
+                    // Unlike the other paths, this update is not wrapped on its own. The catch
+                    // around the whole quote path shows every failure, including render and
+                    // send errors, to the user.
                     await _salesDB.UpdateOrderEmail(DocNumber);
                 }
-                catch (Exception)
+                catch (Exception ex)
                 {
+                    ErrorDialog.ShowDialog(ex, false);
+                    return;
                 }
             }
         }
