@@ -174,6 +174,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         // The quantity and location are recorded as the baseline for the next
                         // edit. The next pick compares against OldLocation, and a cancel restores
                         // OldQty.
+                        bool qtyChanged = SalesEntities.ElementAt(row).Qty != SalesEntities.ElementAt(row).OldQty;
                         SalesEntities.ElementAt(row).OldQty = Qty;
                         SalesEntities.ElementAt(row).OldLocation = LocName;
 
@@ -184,7 +185,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                         // A serial-tracked line loses its serial assignment when the quantity no
                         // longer matches the baseline. If only the bins changed, the serial is
                         // re-checked through the normal BinLocation edit handling.
-                        if (SalesEntities.ElementAt(row).IsInventorySerial && SalesEntities.ElementAt(row).Qty != SalesEntities.ElementAt(row).OldQty)
+                        if (SalesEntities.ElementAt(row).IsInventorySerial && qtyChanged)
                         {
                             SalesEntities.ElementAt(row).SerialOrLot = "Unassigned";
                         }
