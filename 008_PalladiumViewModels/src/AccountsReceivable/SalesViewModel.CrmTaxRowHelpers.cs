@@ -263,7 +263,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 kenyaLinesEntity.Unit = item.Unit;
 
                 // Each line needs an HS code for its part number. The first part without one stops
-                // the whole build with an exception, and no Lines list is assigned.
+                // the whole build with an error message, and no Lines list is assigned.
                 InvEntity invEntity = await commonDB.GetHSCodeByPartNumber(kenyaLinesEntity.PartNumber);
                 if (invEntity != null)
                 {
@@ -272,7 +272,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
                 else
                 {
-                    throw new Exception("Please enter valid HS Code");
+                    ErrorDialog.ShowDialog(new Exception("Please enter valid HS Code"));
+                    return;
                 }
                 kenyaLinesEntity.Price = item.Price;
                 kenyaLinesEntity.Qty = item.Qty;
