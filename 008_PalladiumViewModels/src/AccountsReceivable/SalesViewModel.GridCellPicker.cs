@@ -159,7 +159,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         continue;
                                     }
 
-                                    SalesEntity rowEntity = SalesEntities.ElementAt(row);
+                                    SalesEntity rowEntity = SalesEntities.ElementAt(i);
                                     rowEntity.Location = await FetchInvLocation(SalesEntities.ElementAt(i).Number, true, SalesEntities.ElementAt(row).Location);
                                     FetchLocationChange(i);
                                 }
@@ -386,9 +386,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                          select s;
                     foreach (SalesEntity item in salesList)
                     {
-                        // .Result blocks on the task inside an async method, so the UI thread
-                        // waits for each lookup in turn.
-                        decimal decimalval = _salesDB.GetBuyOutPricebyDocDate(item.Number, _customerPriceList).Result / 100m * item.Cost;
+                        // Each lookup is awaited in turn, so the lines are processed in order.
+                        decimal decimalval = (await _salesDB.GetBuyOutPricebyDocDate(item.Number, _customerPriceList)) / 100m * item.Cost;
                         BuyoutCostList.Add(new BuyoutCostEntity
                         {
                             Index = item.LineNumber,
@@ -424,9 +423,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 salesEntity.MarginPercentage = GetLineMarginPercentage(item.Index);
                             }
 
-                            // The row index passed here is the item's position in BuyoutCostList,
-                            // not its position in the grid.
-                            GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty, true), BuyoutCostList.IndexOf(item), false, false, false, false, false, false, false, false);
+                            // The row index passed here is the edited line's position in the grid.
+                            GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty, true), SalesEntities.ToList().IndexOf(salesEntity), false, false, false, false, false, false, false, false);
                         }
 
                         // Totals are recalculated once after all edited lines are applied, always
