@@ -55,9 +55,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     taxName = await _commonAccessDB.GetTaxInvName(_oEntity.Number);
 
                     taxList = new List<string>(taxName);
-                    // Only the string form of the list is added as a single exemption entry, not
-                    // each tax name.
-                    _oTaxExemptions.Add(taxList.ToString());
+                    // Each tax name is added as its own exemption entry.
+                    foreach (string name in taxList)
+                        _oTaxExemptions.Add(name);
 
                     //Set the tax codes, exemptions, ...
                     _oTaxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref _oTaxExemptions);
@@ -177,7 +177,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                     taxName = await _commonAccessDB.GetTaxInvName(SalesEntities[i].Number);
 
                     taxList = new List<string>(taxName);
-                    _oTaxExemptions.Add(taxList.ToString());
+                    foreach (string name in taxList)
+                        _oTaxExemptions.Add(name);
 
                     //Set the tax codes, exemptions, ...
                     _oTaxLine = new clTaxLine(ref TaxCodes, ref CustomerExemptions, ref _oTaxExemptions);
