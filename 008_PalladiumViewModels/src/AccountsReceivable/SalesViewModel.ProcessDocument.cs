@@ -238,8 +238,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                         }
                                                         else
                                                         {
-                                                            _authorizationViewModel.AuthorizationReasonList.Clear();
-                                                            _authorizationViewModel.AuthorizationReasonList.Add(item.UserName);
+                                                            _authorizationViewModel.UserList.Clear();
+                                                            _authorizationViewModel.UserList.Add(item);
                                                         }
                                                         break;
                                                     }
@@ -251,6 +251,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                     {
                                                         if (userN.Length > 0) { break; }
                                                         userN = _authorizationViewModel.SelectedUser.UserName;
+                                                    }
+                                                    else
+                                                    {
+                                                        return false;
                                                     }
 
                                                     if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
@@ -300,9 +304,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                             _authorizationViewModel.WindowTitle = string.Format(SystemVariables.AuthorizationBlockOverdueInvoiveTitle,
                                                 _authorizationViewModel.WindowTitle);
 
-                                            // In this branch the user list shrinks to just the
-                                            // current user when that user qualifies. The earlier
-                                            // branch clears the reason list instead.
+                                            // As in the earlier branch, the user list shrinks to
+                                            // just the current user when that user qualifies.
                                             var userN = string.Empty;
                                             _authorizationViewModel.UserList = new ObservableCollection<UserEntity>((await _commonAccessDB.GetARUsers()).Where(x => x.SalesInvoice));
 
@@ -601,10 +604,14 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                         break;
                                                     }
 
-                                                    // The first user in the list is always taken as the
-                                                    // authorizer. When the current user qualified, the
-                                                    // list was cut down to that user.
-                                                    _authorizationViewModel.SelectedUser = _authorizationViewModel.UserList.ElementAt(0);
+                                                    // The first user in the list is taken as the
+                                                    // authorizer when none was selected. When the
+                                                    // current user qualified, the list was cut down
+                                                    // to that user.
+                                                    if (_authorizationViewModel.SelectedUser == null)
+                                                    {
+                                                        _authorizationViewModel.SelectedUser = _authorizationViewModel.UserList.ElementAt(0);
+                                                    }
                                                     userN = _authorizationViewModel.SelectedUser.UserName;
                                                     if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password,
                                                         _authorizationViewModel.SelectedUser.Password))
@@ -1037,7 +1044,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             // The delivery-method setting is fetched again and must still mark the method as a
             // courier-enabled sales order before parcels are written. The save number assigned
             // above is used.
-            if ((_transactionType == ARSalesType.SalesInvoice || _transactionType == ARSalesType.Layby) && SelectedDeliveryMethod != null)
+            if ((_transactionType == ARSalesType.SalesInvoice || _transactionType == ARSalesType.Layby) && SelectedDeliveryMethod != null && sisidWeightCapture != null)
             {
                 var loEnvSetting = await _salesDB.GetEnvironmentSetting(SelectedDeliveryMethod);
                 if (loEnvSetting != null && loEnvSetting.IsEnableEnvironment && loEnvSetting.IsSalesOrder)
