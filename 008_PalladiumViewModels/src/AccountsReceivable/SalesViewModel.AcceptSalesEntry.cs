@@ -348,11 +348,10 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                             if (_isMatrixType)
                             {
-                                // In the untaxed branch the PartNumberIncluded result is
-                                // discarded. Every line's Amount is added to the matrix total
-                                // whether or not its part is included.
-                                _tradeDiscounts.PartNumberIncluded(i.Number);
-                                mTotalSubT += i.Amount;
+                                // In the untaxed branch a line's Amount is added to the matrix
+                                // total only when its part is included.
+                                if (_tradeDiscounts.PartNumberIncluded(i.Number))
+                                    mTotalSubT += i.Amount;
                             }
                         }
                     }
