@@ -298,9 +298,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     _oldCustomerName = CustName;
                     CustName = CustNameTemp;
                     _isOverDueMessage = true;
-                    // SetCustomer is not awaited, so the line re-pricing below can start before
-                    // the customer's price list has loaded.
-                    SetCustomer(false, false, false);
+                    // SetCustomer is awaited, so the customer's price list has loaded before the
+                    // line re-pricing below starts.
+                    await SetCustomer(false, false, false);
                     GetCustomerDescription();
                                                      
                     IsRecordEnabled = true;
@@ -537,9 +537,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 if (item.Type == (int)LineType.InventoryItem || item.Type == (int)LineType.SerialLotItem)
                                 {
                                     // For inventory and serial/lot lines the multiplier is the
-                                    // numeric value of the line type itself, not a quantity. Other
-                                    // lines use StockQty.
-                                    multiplier = item.Type;
+                                    // line quantity. Other lines use StockQty.
+                                    multiplier = item.Qty;
                                 }
                                 else
                                 {
@@ -581,7 +580,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         {
                                             
                                                 taxEx.Add(c);
-                                                InteropHelper.TaxName.Add(item.Number, c);
+                                                InteropHelper.TaxName[item.Number] = c;
                                                 
                                         }
                                     }
