@@ -82,8 +82,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             this.RetrieveCustomerSetting.Pricelist, this.DefaultOptions.GPCalcInvLevel,
                             this.DefaultOptions.GPCalcLPP, this.DefaultInvLocation,
                             CommonProperties.PL_oCurrentUser.UserName, this._isBPToolsModes);
-                        // This starts as zero, not null, so HasValue is true even if the price
-                        // lookup fails. In that case the price is overwritten with 0 further down.
+                        // This starts as zero. If the price lookup fails it is set to null, so the
+                        // selling price from the item is kept further down.
                         decimal? salesPrice = default(decimal);
 
                         try
@@ -98,7 +98,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 salesPrice = await GetPricebyDocDate(part, Convert.ToString(this.DocumentDate),
                                     this.RetrieveCustomerSetting.Pricelist);
                         }
-                        catch { }
+                        catch { salesPrice = null; }
                         
                         if (this._invList != null)
                         {
