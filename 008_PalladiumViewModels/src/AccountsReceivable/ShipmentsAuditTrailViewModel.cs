@@ -21,6 +21,7 @@ using System.Collections.ObjectModel;
 using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
+using System.Threading.Tasks;
 using System.Windows.Forms;
 
 #endregion
@@ -485,7 +486,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                     }
                                     if (deliveryObj.IsEnableEnvironment != true)
                                     {
-                                        return;
+                                        continue;
                                     }
 
                                     string tempWayBillNo = String.Empty;
@@ -758,6 +759,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 List<string> wayBillINIDList = new List<string>();
 
+                try
+                {
                 foreach (InvoiceOrderDetailsEntity salesItem in SalesInvoiceEntities.Where(x => x.IsRowSelected == true))
                 {
                     // Only rows whose status was set to "Complete" by the last refresh are sent.
@@ -832,9 +835,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                         #endregion
 
                         #region Reciever Address
-                        // Receiver address is taken from invoice parcel rows only. Order documents
-                        // find no match here unless an invoice row shares the ID.
-                        InvoiceDocParcelsEntity entityParcel = inoiceDocParcelsIDList.Where(x => x.InvDocID == salesItem.InvDocID).FirstOrDefault();
+                        // Invoices take the receiver address from their parcel rows by InvDocID
+                        // and orders by OrdDocID.
+                        InvoiceDocParcelsEntity entityParcel = SelectedDocument.ToLower().Contains("invoice") ? inoiceDocParcelsIDList.Where(x => x.InvDocID == salesItem.InvDocID).FirstOrDefault() : orderDocParcelsIDList.Where(x => x.OrdDocID == salesItem.InvDocID).FirstOrDefault();
                         if (entityParcel != null)
                         {
                             wbhObject.GetType().GetProperty("ReceiverAdd1").SetValue(wbhObject, entityParcel.ReceiverAddr1);
@@ -977,7 +980,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                             // Only a header result of "0000" marks the document as issued. A
                             // "0001" header whose parcels were sent still throws here, so later
-                            // selected rows are not sent and nothing is written back.
+                            // selected rows are not sent.
                             if (wbhResultCode == "0000")
                             {
                                 if (isLive)
@@ -1008,10 +1011,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                         }
                     }
                 }
-                // Runs only after every selected row has been handled without an exception. A
-                // throw partway through skips this update, so rows whose waybills the service
-                // already accepted stay unmarked.
-                await _shipmentAuditTrailDB.UpdateShipmentAuditTrailData(wayBillSOIDList, wayBillINIDList);
+                }
+                finally
+                {
+                    // Runs after the selected rows have been handled, also when one of them
+                    // throws, so rows whose waybills the service already accepted are marked.
+                    await _shipmentAuditTrailDB.UpdateShipmentAuditTrailData(wayBillINIDList, wayBillSOIDList);
+                }
 
                 // Raising the change for the selected document asks bound views to re-read it. The
                 // setter itself is not run, so this does not reload the grid.
@@ -1030,7 +1036,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             try
             {
-                CommonPrintPreview();
+                await CommonPrintPreview();
 
                 // Prints without showing a dialog, using the report built by CommonPrintPreview.
                 GrapeCity.ActiveReports.PrintExtension.Print(report, false, false);
@@ -1059,9 +1065,9 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// PreviewClick
         /// </summary>
-        private void PreviewClick()
+        private async void PreviewClick()
         {
-            this.CommonPrintPreview();
+            await this.CommonPrintPreview();
 
             ActiveReportViewerViewModel activeReportViewerViewModel = new ActiveReportViewerViewModel();
 
@@ -1113,7 +1119,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <summary>
         /// CommonPrintPreview
         /// </summary>
-        public async void CommonPrintPreview()
+        public async Task CommonPrintPreview()
         {
             // The report data is fetched with the same document type, display-all flag and date
             // range as the grid.
