@@ -839,6 +839,7 @@ namespace Palladium.ViewModels
             // The assignment chain sets every field to empty. Each setter also re-runs
             // OkEnableValidation, which leaves OK disabled.
             Code = Description = DepAccNo = DepAccDesc = ExpAccNo = ExpAccDesc = AssetAccNo = AssetAccDesc = RepairAccNo = RepairAccDesc = PLSaleAccNo = PLSaleAccDesc = string.Empty;
+            IsChkInActiveChecked = false;
             IsCodeEnabled = true;
         }
         /// <summary>
@@ -1075,7 +1076,7 @@ namespace Palladium.ViewModels
                     AssetTypes = new ObservableCollection<AssetTypeEntity>(data.Where(t => t.Code.ToLower().Contains(SearchText.ToLower()) || t.Description.ToLower().Contains(SearchText.ToLower())));
                 }
             }
-            else
+            else if (AssetTypesData != null)
             {
                 var data = IsInActive == false ? AssetTypesData.Where(x => x.Inactive == false) : AssetTypesData;
                 AssetTypes = new ObservableCollection<AssetTypeEntity>(data);
@@ -1091,6 +1092,7 @@ namespace Palladium.ViewModels
             // Clearing the text already rebuilds AssetTypes through FilteredData. The lines below
             // then rebuild it again from the new IsInActive value.
             SearchText = string.Empty;
+            if (AssetTypesData == null) return;
             if (IsInActive)
                 AssetTypes = new ObservableCollection<AssetTypeEntity>(AssetTypesData);
             else
