@@ -1068,7 +1068,7 @@ namespace Palladium.ViewModels.Business.BankManager
         /// Adds the bank configuration.
         /// </summary>
         /// <param name="isEdit">if set to <c>true</c> [is edit].</param>
-        private void AddBankConfiguration(bool isEdit)
+        private async void AddBankConfiguration(bool isEdit)
         {
             try
             {
@@ -1088,10 +1088,11 @@ namespace Palladium.ViewModels.Business.BankManager
                          Pin = "";
                          InActive = Convert.ToBoolean(SelectedBankConfiguration.IsInactive);
                          // The bank list for this country loads asynchronously after
-                         // SelectedCountry is set. The BankList lookup below may still be reading
-                         // the previous country's list.
+                         // SelectedCountry is set. It is awaited here so the BankList lookup below
+                         // reads this country's list.
                          var countryId = (CountryList.Where(x => x.CountryISOCode == SelectedBankConfiguration.CountryISOCode)).FirstOrDefault();
                          SelectedCountry = countryId;
+                         await BindBankList();
                          var listIds = BankList.Where(x => x.BankId == Convert.ToString(SelectedBankConfiguration.IdBank)); //to set selected bank in grid from the bank list
                          var listIds1 = listIds.FirstOrDefault();
                          SelectedBank = listIds1;
