@@ -583,14 +583,14 @@ namespace Palladium.ViewModels.Business.BankManager
                     TakenBalance = beginningBalanceList.FirstOrDefault().Amount;
                     OLDOpeningBalance = beginningBalanceList.FirstOrDefault().Amount;
                     OpeningBalance = beginningBalanceList.FirstOrDefault().Amount;
+                    // FirstImportDate is set only once; the first retrieval date marks the range
+                    // in which the opening balance can be edited.
+                    if (FirstImportDate == default(DateTime))
+                        FirstImportDate = beginningBalanceList.FirstOrDefault().RetrivedDate;
                     // Setting FromDate runs GetVirtualOpeningBalance only after the constructor
                     // sets _isLoaded.
                     FromDate = beginningBalanceList.FirstOrDefault().RetrivedDate;
                     ToDate = DateTime.Now;
-                    // FirstImportDate is set only once; the first retrieval date marks the range
-                    // in which the opening balance can be edited.
-                    if (FirstImportDate == default(DateTime))
-                        FirstImportDate = FromDate;
                 }
             }
             catch (Exception ex)
