@@ -692,6 +692,8 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
 
         public async void LoadCubesView()
         {
+            try
+            {
             // The cube list is read twice, once for standard cubes and once for custom cubes,
             // split on IsCustomCube.
             ObservableCollection<BusinessIntelligenceCubeEntity> objBICubeEntityList = new ObservableCollection<BusinessIntelligenceCubeEntity>(
@@ -742,6 +744,11 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
 
             // The custom list always starts on the placeholder after a reload.
             this.CustomViewSelectedValue = this.CustomViewsList.Where(p => p.CubeName == "-- Select View --").FirstOrDefault();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         private void LoadFiledList(DataColumnCollection dataColumns)
