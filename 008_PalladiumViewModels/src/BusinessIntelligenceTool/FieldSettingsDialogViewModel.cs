@@ -365,15 +365,15 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
                                     NumberCategoryList.Add("Number");
                                     NumberTabVisibility = Visibility.Visible;
                                     SampleDataFormatNumber = 12345.ToString(SysPivotGridField.CellFormat);
-                                    // The decimal count is the length of the text after the last
+                                    // The decimal count is the number of digits after the last
                                     // culture decimal separator. Example: a CellFormat of "n2"
-                                    // gives "12,345.00" in an en-US culture, so the tail ".00" has
-                                    // length 3 and DecimalPlaceText becomes "2". With no
+                                    // gives "12,345.00" in an en-US culture, and "p2" gives
+                                    // "1,234,500.00 %", so DecimalPlaceText becomes "2". With no
                                     // separator, as for "n0" giving "12,345", the count is "0".
                                     if (SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator) == -1)
                                         DecimalPlaceText = "0";
                                     else
-                                        DecimalPlaceText = (SampleDataFormatNumber.Substring(SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))).Length - 1 + "";
+                                        DecimalPlaceText = (SampleDataFormatNumber.Substring(SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))).Skip(1).TakeWhile(c => Char.IsDigit(c)).Count() + "";
                                     SummaryTypeList = Enum.GetNames(typeof(FieldSummaryType)).ToList();
                                     SummaryDisplayTypeList = Enum.GetNames(typeof(FieldSummaryDisplayType)).ToList();
                                 }
@@ -429,7 +429,7 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
                                     if (SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator) == -1)
                                         DecimalPlaceText = "0";
                                     else
-                                        DecimalPlaceText = (SampleDataFormatNumber.Substring(SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))).Length - 1 + "";
+                                        DecimalPlaceText = (SampleDataFormatNumber.Substring(SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))).Skip(1).TakeWhile(c => Char.IsDigit(c)).Count() + "";
                                     SummaryTypeList = Enum.GetNames(typeof(FieldSummaryType)).ToList();
                                     SummaryDisplayTypeList = Enum.GetNames(typeof(FieldSummaryDisplayType)).ToList();
                                 }
@@ -449,7 +449,7 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
                     if (SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator) == -1)
                         DecimalPlaceText = "0";
                     else
-                        DecimalPlaceText = (SampleDataFormatNumber.Substring(SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))).Length - 1 + "";
+                        DecimalPlaceText = (SampleDataFormatNumber.Substring(SampleDataFormatNumber.LastIndexOf(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))).Skip(1).TakeWhile(c => Char.IsDigit(c)).Count() + "";
                     SummaryTypeList = Enum.GetNames(typeof(FieldSummaryType)).ToList();
                     SummaryDisplayTypeList = Enum.GetNames(typeof(FieldSummaryDisplayType)).ToList();
                 }
