@@ -23,7 +23,7 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
 
         #region FixAreas
         /// <summary>
-        /// When this property changes on a grid, that grid's area changes are routed through
+        /// While this property is true on a grid, that grid's area changes are routed through
         /// OnPivotFieldAreaChanging.
         /// </summary>
         public static readonly System.Windows.DependencyProperty FixAreasProperty =
@@ -51,14 +51,16 @@ namespace Palladium.ViewModels.BusinessIntelligenceTool
         private static void OnFixAreasPropertyChanged(System.Windows.DependencyObject d,
     System.Windows.DependencyPropertyChangedEventArgs e)
         {
-            // Non-grid targets are ignored. The handler is attached to the grid whose property
-            // changed.
+            // Non-grid targets are ignored. The handler is detached from the grid whose property
+            // changed, and attached again only when the new value is true.
             DevExpress.Xpf.PivotGrid.PivotGridControl pivotGrid = d as DevExpress.Xpf.PivotGrid.PivotGridControl;
             if (pivotGrid == null)
                 return;
             // The same static handler serves every grid. It finds the grid through the field's
             // Parent rather than the sender.
-            pivotGrid.FieldAreaChanging += new DevExpress.Xpf.PivotGrid.PivotFieldAreaChangingEventHandler(OnPivotFieldAreaChanging);
+            pivotGrid.FieldAreaChanging -= new DevExpress.Xpf.PivotGrid.PivotFieldAreaChangingEventHandler(OnPivotFieldAreaChanging);
+            if ((bool)e.NewValue)
+                pivotGrid.FieldAreaChanging += new DevExpress.Xpf.PivotGrid.PivotFieldAreaChangingEventHandler(OnPivotFieldAreaChanging);
         }
 
         /// <summary>
