@@ -422,9 +422,9 @@ namespace Palladium.ViewModels.CRM
             if (ActionsTypeDataEntities != null && ActionsTypeDataEntities.Count > 0 && !string.IsNullOrEmpty(SearchText))
             {
                 if (IsInactiveShow)
-                    ActionsTypeEntities = new ObservableCollection<ActionsTypeEntity>(ActionsTypeDataEntities.Where(a => (a.ActionType.ToLower().Contains(SearchText.ToLower()) || a.ActionDescription.ToLower().Contains(SearchText.ToLower())) && !a.IsInactive));
+                    ActionsTypeEntities = new ObservableCollection<ActionsTypeEntity>(ActionsTypeDataEntities.Where(a => (a.ActionType.ToLower().Contains(SearchText.ToLower()) || (a.ActionDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())) && !a.IsInactive));
                 else
-                    ActionsTypeEntities = new ObservableCollection<ActionsTypeEntity>(ActionsTypeDataEntities.Where(a => a.ActionType.ToLower().Contains(SearchText.ToLower()) || a.ActionDescription.ToLower().Contains(SearchText.ToLower())));
+                    ActionsTypeEntities = new ObservableCollection<ActionsTypeEntity>(ActionsTypeDataEntities.Where(a => a.ActionType.ToLower().Contains(SearchText.ToLower()) || (a.ActionDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())));
             }
             else if (ActionsTypeDataEntities != null && ActionsTypeDataEntities.Count > 0 && string.IsNullOrEmpty(SearchText))
             {
