@@ -545,15 +545,16 @@ namespace Palladium.ViewModels.CRM
         {
             if (IsNewForm && !isOk && IsInserted)
             {
-                // GetActvityGroupList is not awaited, so the lookup on the next line searches
-                // whatever ActivityGroupsEntity holds at that moment.
-                GetActvityGroupList();
-                SelectedActivityGroupEntity = ActivityGroupsEntity.Where(w => w.ActivityGroupName == ActivityGroupName && w.ActivityGroupDescription == ActivityGroupDescription).FirstOrDefault();
+                // The lookup reads the group list straight from the database, so it sees the
+                // group that was inserted early.
+                IEnumerable<ActivityGroupEntity> ieActivityGroups = await activityGroupDB.GetActivityGroupList();
+                SelectedActivityGroupEntity = ieActivityGroups.Where(w => w.ActivityGroupName == ActivityGroupName && w.ActivityGroupDescription == ActivityGroupDescription).FirstOrDefault();
                 // A null or blank match means nothing was found to delete.
                 if (SelectedActivityGroupEntity != null && !string.IsNullOrWhiteSpace(SelectedActivityGroupEntity.ActivityGroupName))
                 {
                     await activityGroupDB.DeleteActivityGroup(SelectedActivityGroupEntity);
                 }
+                GetActvityGroupList();
             }
             // Reset on every close, so a later close cannot delete the group again.
             IsNewForm = false;
