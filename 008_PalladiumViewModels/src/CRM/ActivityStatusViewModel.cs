@@ -471,15 +471,15 @@ namespace Palladium.ViewModels.CRM
                 if (IsInactiveShow)
                 {
                     // Search is a case-insensitive substring match on either the type or the
-                    // description. A null StatusType or StatusDescription on any row throws here.
+                    // description. A null StatusType on any row throws here.
                     // When called from the SearchText setter, that exception is not caught.
                     ActivityStatusEntities = new ObservableCollection<Entities.ActivityStatusEntity>(ActivityStatusDataEntities.Where(a => (a.StatusType.ToLower().Contains(SearchText.ToLower()) ||
-                                                                                                           a.StatusDescription.ToLower().Contains(SearchText.ToLower())) && a.IsInactive == false));
+                                                                                                           (a.StatusDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())) && a.IsInactive == false));
                 }
                 else
                 {
                     ActivityStatusEntities = new ObservableCollection<Entities.ActivityStatusEntity>(ActivityStatusDataEntities.Where(a => ((a.StatusType.ToLower().Contains(SearchText.ToLower()) ||
-                                                                                                          a.StatusDescription.ToLower().Contains(SearchText.ToLower())))));
+                                                                                                          (a.StatusDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())))));
 
                 }
             }
