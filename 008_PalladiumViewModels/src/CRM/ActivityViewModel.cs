@@ -463,13 +463,13 @@ namespace Palladium.ViewModels.CRM
             {
                 if (!string.IsNullOrEmpty(SearchText))
                 {
-                    // A null name, description or group name on any row throws here; the catch
+                    // A null name or group name on any row throws here; the catch
                     // shows the error and the selection is left unchanged.
                     if (ActivityEntities.Where(a => (a.ActivityName.ToLower().StartsWith(SearchText.ToLower())) 
-                    || (a.ActivityDescription.ToLower().StartsWith(SearchText.ToLower())) || (a.ActivityGroupName.ToLower().StartsWith(SearchText.ToLower()))).Count() > 0)
+                    || ((a.ActivityDescription ?? string.Empty).ToLower().StartsWith(SearchText.ToLower())) || (a.ActivityGroupName.ToLower().StartsWith(SearchText.ToLower()))).Count() > 0)
                     {
                         this.SelectedActivityEntity = ActivityEntities.Where(a => a.ActivityName.ToLower().StartsWith(SearchText.ToLower())
-                        || (a.ActivityDescription.ToLower().StartsWith(SearchText.ToLower())) || (a.ActivityGroupName.ToLower().StartsWith(SearchText.ToLower()))).FirstOrDefault();
+                        || ((a.ActivityDescription ?? string.Empty).ToLower().StartsWith(SearchText.ToLower())) || (a.ActivityGroupName.ToLower().StartsWith(SearchText.ToLower()))).FirstOrDefault();
 
                     }
                 }
