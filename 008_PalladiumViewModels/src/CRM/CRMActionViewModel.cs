@@ -273,10 +273,12 @@ namespace Palladium.ViewModels.CRM
                 else
                 {
                     DateErrorMessage = "";
-                    // This overrides any false value set by OkButtonValidation whenever the times
-                    // are in order. Because of that, the result depends on which of the two ran
-                    // last.
-                    IsValidActionSave = true;
+                    // When the times are in order and the form is editable, the save flag is
+                    // refreshed by OkButtonValidation.
+                    if (IsCalendarEnabled)
+                    {
+                        OkButtonValidation();
+                    }
                 }
                 return _startTime;
             }
@@ -303,7 +305,10 @@ namespace Palladium.ViewModels.CRM
                 else
                 {
                     DateErrorMessage = "";
-                    IsValidActionSave = true;
+                    if (IsCalendarEnabled)
+                    {
+                        OkButtonValidation();
+                    }
                 }
                 return _endTime;
             }
@@ -829,7 +834,8 @@ namespace Palladium.ViewModels.CRM
             IsCalendarEndTimeEnabled = false;
             IsEmailEnabled = false;
             // The status, type, user and notification loaders start here. The edit-mode lookups
-            // further down fall back to a blank entity whenever the matching list is still empty.
+            // further down fall back to a blank entity while the matching list is still empty, and
+            // the status and type loaders select the stored entries once they finish.
             LoadSQLData();
             FileCount = 0;
             _actionUpdateMode = actionUpdateMode;
@@ -1623,6 +1629,8 @@ namespace Palladium.ViewModels.CRM
 		/// </summary>
 		private async void GetActivityDocuments()
 		{
+			try
+			{
 			// A new list is assigned before the await, so the dialog shows no files until the
 			// download finishes.
 			FileList = new ObservableCollection<string>();
@@ -1642,6 +1650,11 @@ namespace Palladium.ViewModels.CRM
 					// updated here by hand.
 					FileCount = FileList.Count;
 				}
+			}
+			}
+			catch (Exception ex)
+			{
+				ErrorDialog.ShowDialog(ex);
 			}
 		}
         /// <summary>
@@ -1680,6 +1693,14 @@ namespace Palladium.ViewModels.CRM
                 // Inactive statuses are left out, so a stored status that is now inactive cannot
                 // be found when the form is opened for editing.
                 ActivityActionStatusEntities = new ObservableCollection<ActivityActionsStatusEntity>(activityacttion.Where(x => x.IsInactive == false));
+                if (!string.IsNullOrWhiteSpace(SelectedCRMActivityActionEntity.ActionStatus)
+                    && (SelectedActivityActionStatus == null || string.IsNullOrWhiteSpace(SelectedActivityActionStatus.StatusType)))
+                {
+                    SelectedActivityActionStatus = ActivityActionStatusEntities.FirstOrDefault(x => x.StatusType == SelectedCRMActivityActionEntity.ActionStatus) ?? new ActivityActionsStatusEntity();
+                    IsReopenActionEnabled = SelectedActivityActionStatus.StatusGroup == 3;
+                    ChangeVisibility(SelectedActivityActionStatus.StatusGroup == 3 ? ActionUpdateMode.All_ReadOnly : _actionUpdateMode);
+                    OkButtonValidation();
+                }
             }
             catch (Exception ex)
             {
@@ -1696,6 +1717,13 @@ namespace Palladium.ViewModels.CRM
                 var actiontypeList = await new ActionsTypeDB().GetActionTypeList();
                 // Inactive action types are left out in the same way as statuses.
                 ActionTypeEntities = new ObservableCollection<ActionsTypeEntity>(actiontypeList.Where(x => x.IsInactive == false));
+                if (!string.IsNullOrWhiteSpace(SelectedCRMActivityActionEntity.ActionType)
+                    && (SelectedActionTypeEntity == null || string.IsNullOrWhiteSpace(SelectedActionTypeEntity.ActionType)))
+                {
+                    var storedEmailID = EmailID;
+                    SelectedActionTypeEntity = ActionTypeEntities.FirstOrDefault(x => x.ActionType == SelectedCRMActivityActionEntity.ActionType) ?? new ActionsTypeEntity();
+                    EmailID = storedEmailID;
+                }
             }
             catch (Exception ex)
             {
