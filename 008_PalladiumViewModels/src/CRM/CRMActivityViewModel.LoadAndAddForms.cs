@@ -85,11 +85,11 @@ namespace Palladium.ViewModels.CRM
               if (String.Compare(CustomerCurrencyCode, SystemVariables.PL_HomeCurrencyCode) != 0 && SystemVariables.PL_MulticurrencyEnabled)
               {
                 // Foreign-currency branch: balance and open orders use the F amounts so every
-                // figure is in the customer's currency. The plain CreditLimit is used here, not
-                // the temporary override held in _creditLimitAmount. Example: limit 10,000,
+                // figure is in the customer's currency. The limit is _creditLimitAmount, which
+                // holds an active temporary override. Example: limit 10,000,
                 // BalDueF 7,500, OpenOrdersF 3,000 with open orders included gives -500, shown in
                 // red; without them it gives 2,500.
-                var availCredit = (CarCustomer.CreditLimit - (CarCustomer.BalDueF + (_defaultOptions.ARIncludeOpenOrdersInCreditLimit ? CarCustomer.OpenOrdersF : 0)));
+                var availCredit = (_creditLimitAmount - (CarCustomer.BalDueF + (_defaultOptions.ARIncludeOpenOrdersInCreditLimit ? CarCustomer.OpenOrdersF : 0)));
 
                 if (CarCustomer.IsCreditCtrl)
                 {
@@ -138,7 +138,7 @@ namespace Palladium.ViewModels.CRM
               }
               // Home-currency figures use BalDue and OpenOrders and are formatted in the home
               // currency code, whatever the customer's currency.
-              var availCredit1 = (CarCustomer.CreditLimit - (CarCustomer.BalDue + (_defaultOptions.ARIncludeOpenOrdersInCreditLimit ? CarCustomer.OpenOrders : 0)));
+              var availCredit1 = (_creditLimitAmount - (CarCustomer.BalDue + (_defaultOptions.ARIncludeOpenOrdersInCreditLimit ? CarCustomer.OpenOrders : 0)));
 
               if (CarCustomer.IsCreditCtrl)
               {
