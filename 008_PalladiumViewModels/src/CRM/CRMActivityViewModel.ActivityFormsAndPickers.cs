@@ -395,7 +395,7 @@ namespace Palladium.ViewModels.CRM
 
                     if (SelectedCRMActivityActionEntity != null && SelectedCRMActivityActionEntity.ActivityActionID > 0)
                     {
-                        await _cRMActivityDB.DeleteCRMActivityAction(SelectedCRMActivityActionEntityDashboard);
+                        await _cRMActivityDB.DeleteCRMActivityAction(SelectedCRMActivityActionEntity);
                     }
 
                     this.CRMActivityActionEntities.Remove(SelectedCRMActivityActionEntity);
