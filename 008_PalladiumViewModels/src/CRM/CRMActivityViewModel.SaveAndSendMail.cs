@@ -163,8 +163,8 @@ namespace Palladium.ViewModels.CRM
                             crMActivityEntity.ActivityCreatedUser = user;
                             // SendMail is async void and is not awaited, so these sends overlap
                             // with each other and with the loop that keeps changing
-                            // ActivityCreatedUser. A send that resumes after its await can
-                            // therefore see a later member's name.
+                            // ActivityCreatedUser. Each send reads the member's name before its
+                            // await, so a later member's name does not reach it.
                             this.SendMail(CRMNotificationEnums.ActivityCreated, crMActivityEntity);
                         }
                     }
@@ -278,10 +278,11 @@ namespace Palladium.ViewModels.CRM
 
                             EmailMessage = EmailMessage.Replace("\r\n", "<br/>");
 
-                            string userEmail = await _cRMActivityDB.GetUserEmailID(crmActivity.ActivityCreatedUser);
+                            string recipientUser = crmActivity.ActivityCreatedUser;
+                            string userEmail = await _cRMActivityDB.GetUserEmailID(recipientUser);
                             // No mail is sent when the address is blank, or when the recipient is
                             // the current user, so users are never mailed about their own changes.
-                            if (!string.IsNullOrWhiteSpace(userEmail) && CommonProperties.PL_oCurrentUser.UserName != crmActivity.ActivityCreatedUser)
+                            if (!string.IsNullOrWhiteSpace(userEmail) && CommonProperties.PL_oCurrentUser.UserName != recipientUser)
                             {
                                 email.SendMailHTML(
                                                     userEmail,
