@@ -252,6 +252,8 @@ namespace Palladium.ViewModels.CRM
         /// </summary>
         private async void GetActivityDocuments()
         {
+            try
+            {
             FileList = new ObservableCollection<string>();
             // Either the assigned or the unassigned selection must be non-null. The assigned one
             // wins when both are set.
@@ -277,6 +279,11 @@ namespace Palladium.ViewModels.CRM
                     FileCount = FileList.Count;
 
                 }
+            }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }     
       
@@ -325,7 +332,7 @@ namespace Palladium.ViewModels.CRM
         /// <summary>
         /// Private method to Load ActivityUser FieldList by Id.
         /// </summary>
-        private void LoadActivityUserFieldList()
+        private async void LoadActivityUserFieldList()
         {
             try
             {
@@ -334,19 +341,19 @@ namespace Palladium.ViewModels.CRM
                 // load as new, with ID 0.
                 if (SelectedCRMActivityEntity != null && !string.IsNullOrWhiteSpace(SelectedCRMActivityEntity.ActivityGroupName) && !string.IsNullOrWhiteSpace(SelectedCRMActivityEntity.ActivityName) && SelectedActivityGroupEntity != null && !string.IsNullOrWhiteSpace(SelectedActivityGroupEntity.ActivityGroupName))
                 {
-                    GetActivityUserFieldListByID(SelectedActivityGroupEntity.ActivityGroupName, true, SelectedCRMActivityEntity.ActivityID);
+                    UserItemTypeFieldEntities = new ObservableCollection<CRMItemTypeOptFieldsEntity>(await _cRMActivityDB.GetActivityUserFieldListByID(SelectedActivityGroupEntity.ActivityGroupName, true, SelectedCRMActivityEntity.ActivityID));
                 }
                 else if (SelectedActivityGroupEntity != null && !string.IsNullOrWhiteSpace(SelectedActivityGroupEntity.ActivityGroupName))
                 {
-                    GetActivityUserFieldListByID(SelectedActivityGroupEntity.ActivityGroupName, false, 0);
+                    UserItemTypeFieldEntities = new ObservableCollection<CRMItemTypeOptFieldsEntity>(await _cRMActivityDB.GetActivityUserFieldListByID(SelectedActivityGroupEntity.ActivityGroupName, false, 0));
                 }
                 else
                 {
                     UserItemTypeFieldEntities = new ObservableCollection<CRMItemTypeOptFieldsEntity>();
                 }
 
-                // The field lookups above are async void and are not awaited. The user control may
-                // therefore be rebuilt before UserItemTypeFieldEntities has been replaced.
+                // The field lookups above are awaited, so the user control is rebuilt after
+                // UserItemTypeFieldEntities has been replaced.
                 LoadServiceableItemFields(true);
 
             }
