@@ -91,13 +91,12 @@ namespace Palladium.ViewModels.CRM
         }
 
 		/// <summary>
-		/// LoadSqlData is async void and is not awaited, so the filter below runs on the
-		/// collections as they were before the reload. The reload's later assignments then replace
-		/// ResourceDetails with the full user list, which can undo this filter.
+		/// LoadSqlData is awaited, so the filter below runs on the collections as they are after
+		/// the reload.
 		/// </summary>
-		public void BindResources()
+		public async void BindResources()
 		{
-            LoadSqlData();
+            await LoadSqlData();
 
             if(!ShowAllUser)
             {
@@ -183,7 +182,7 @@ namespace Palladium.ViewModels.CRM
             }
         }
 
-        private async void LoadSqlData()
+        private async Task LoadSqlData()
         {
             try
             {
