@@ -253,6 +253,7 @@ namespace Palladium.ViewModels.CRM
                     // exception reaches the caller and ends the loop.
                     File.Copy(item, _fn, true);
                     FileList.Add(_fn);
+                    RemoveFileList.Remove(_fn);
                 }
             }
         }
