@@ -125,7 +125,7 @@ namespace Palladium.ViewModels
         {
             try
             {
-                if (SelectedCenterPickerTreeData.IsTreeForeColor == true)
+                if (SelectedCenterPickerTreeData != null && SelectedCenterPickerTreeData.IsTreeForeColor == true)
                 {
                     if (isOk)
                     {
@@ -156,7 +156,7 @@ namespace Palladium.ViewModels
         }
         public void DoubleClickPickCenter(bool isok)
         {
-            if (SelectedCenterPickerTreeData.IsTreeForeColor == false)
+            if (SelectedCenterPickerTreeData == null || SelectedCenterPickerTreeData.IsTreeForeColor == false)
                 return;
             PickCenterClick(isok);
 
