@@ -648,9 +648,9 @@ namespace Palladium.ViewModels
                 }
                 else
                 {
-                    // The label is compared as formatted text ("#,##0.00"), while 100.ToString()
-                    // gives "100", so the check depends on both strings matching exactly.
-                    if (TotalPercentLabel != 100.ToString())
+                    // The label's underlying total is compared with 100 as a number, so the
+                    // display format does not affect the check.
+                    if (_totalPercentLabel != 100)
                     {
                         throw new InvalidUserOperationException(ExceptionMessage.CentersPartialAllocation);
                     }
@@ -870,11 +870,11 @@ namespace Palladium.ViewModels
                 }
 
                 var percent = AllocationList.LastOrDefault();
-                var allRowPercentSum = AllocationList.Sum(a => a.Percent);
+                var allRowPercentSum = AllocationList.Where(a => a != percent).Sum(a => a.Percent);
 
                 // The last row takes whatever is left of 100, rounded to a whole number; for
-                // example rows at 30 and 45 give it 25. If the rows already total 100 or more it
-                // gets 0.
+                // example rows at 30 and 45 give it 25. If the other rows already total 100 or
+                // more it gets 0.
                 percent.Percent = allRowPercentSum < 100 ? Math.Round(100 - allRowPercentSum) : 0;
 
                 if (SelectedAllocationType == CommonFunctions.GetDescription(CentersAllocationType.Whole))
