@@ -177,6 +177,7 @@ namespace Palladium.ViewModels {
                 // The enum value is passed to the repository as its integer.
                 var ents = await _commonAccessDB.GetContacts((int)this._contactsFrom);
                 this.AllContacts = new ObservableCollection<ContactEntity>(ents);
+                this.AllContactsCopy = new ObservableCollection<ContactEntity>(ents);
 
                 if (this.AllContacts != null && this.AllContacts.Count > 0) {
                     // The first contact is preselected so that OK starts enabled whenever the list
@@ -228,8 +229,8 @@ namespace Palladium.ViewModels {
                     if (!string.IsNullOrEmpty(search)) {
                         search = search.ToLower();
                         // Partial mode lowercases both sides and matches a substring of any of the
-                        // four fields. A null field throws here.
-                        this.AllContacts = new ObservableCollection<ContactEntity>(this.AllContactsCopy.Where(t => t.Name.ToLower().Contains(search) || t.JobTitle.ToLower().Contains(search) || t.Email.ToLower().Contains(search) || t.Description.ToLower().Contains(search)));
+                        // four fields. A null field counts as empty.
+                        this.AllContacts = new ObservableCollection<ContactEntity>(this.AllContactsCopy.Where(t => (t.Name ?? "").ToLower().Contains(search) || (t.JobTitle ?? "").ToLower().Contains(search) || (t.Email ?? "").ToLower().Contains(search) || (t.Description ?? "").ToLower().Contains(search)));
                     } else {
                         this.AllContacts = new ObservableCollection<ContactEntity>(this.AllContactsCopy);
                     }
