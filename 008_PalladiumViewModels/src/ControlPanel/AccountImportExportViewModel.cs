@@ -240,6 +240,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void BindAccounts()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second call during a load sets _isReturn, so that its finally block does not
@@ -250,6 +251,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleAccountEntities = true;
                 ShowStatus = true;
 
@@ -306,7 +308,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                 {
                     if (EventUpdateProgressStatus != null)
@@ -372,6 +375,11 @@ namespace Palladium.ViewModels.ControlPanel
                     dt = dt.Rows.Cast<DataRow>().Where(
                     row => !row.ItemArray.All(field =>
                     field is System.DBNull || string.IsNullOrWhiteSpace(field as string))).CopyToDataTable();
+
+                    foreach (DataRow blankRow in dt.Rows)
+                        for (int c = 0; c < 24; c++)
+                            if (blankRow.IsNull(c))
+                                blankRow[c] = string.Empty;
 
 
                     // Rows are dropped without a message if any of columns 0 to 23 contains "=",
@@ -487,6 +495,7 @@ namespace Palladium.ViewModels.ControlPanel
         private async void ImportFile()
         {
             int importRslt = 0;
+            bool ownsLoad = false;
 
             try
             {
@@ -499,6 +508,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                 _isLoading = true;
 
+                ownsLoad = true;
                 if (AccountEntitiesTemp.Count == 0)
                     return;
 
@@ -571,7 +581,7 @@ namespace Palladium.ViewModels.ControlPanel
                     // All rows are written in one ambient transaction with a 15 minute timeout. A
                     // larger import must finish inside that time, or the whole transaction is
                     // aborted.
-                    using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                    using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                     {
                         // ShowStatus is set once GLValidationCheck has run. In that case only rows
                         // marked with the success message are imported, and rows marked "Failed -
@@ -651,6 +661,10 @@ namespace Palladium.ViewModels.ControlPanel
                             System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ImportError8152, importRslt), SystemVariables.ApplicationProductName,
                            System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
                             break;
+                        default:
+                            System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName,
+                            System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
+                            break;
                     }
                 }
                 else
@@ -673,7 +687,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
 
             }
         }
