@@ -165,6 +165,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void BindAssets()
         {
+            var ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -174,6 +175,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleAssetsEntities = true;
 
                 await Task.Run(async () =>
@@ -225,7 +227,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if(!_isReturn)
                     EventUpdateProgressStatus?.Invoke("");
             }
@@ -299,12 +302,14 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void ImportFile()
         {
+            var ownsLoad = false;
             try
             {
                 if (_isLoading)
                     return;
 
                 _isLoading = true;
+                ownsLoad = true;
 
                 // Counters are captured by the Task.Run lambda and read after the await for the
                 // summary message.
@@ -375,10 +380,9 @@ namespace Palladium.ViewModels.ControlPanel
                     await Task.Run(async () =>
                     {
                         // Default scope. All rows commit together, or none do, if the loop breaks
-                        // on an error or an exception escapes. Because the awaits inside the scope
-                        // do not enable async flow, the ambient transaction may not reach the
-                        // continuations after the first await.
-                        using (var scope = new TransactionScope())
+                        // on an error or an exception escapes. Async flow is enabled, so the
+                        // ambient transaction follows the continuations after each await.
+                        using (var scope = new TransactionScope(TransactionScopeAsyncFlowOption.Enabled))
                         {
                             foreach (AssetsEntity item in AssetsEntities)
                             {
@@ -435,7 +439,7 @@ namespace Palladium.ViewModels.ControlPanel
                             var errorMsg = importResult.Substring(importResult.IndexOf(':') + 2);
 
                             // 547 and 8152 have their own message formats. Any other error number
-                            // shows no specific dialog, and the count summary below still appears.
+                            // shows its message as is, and the count summary below still appears.
                             if (iErrorNumber == 547)
                             {
                                 System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportAssetsError547, errorMsg), SystemVariables.ApplicationProductName,
@@ -444,6 +448,11 @@ namespace Palladium.ViewModels.ControlPanel
                             else if (iErrorNumber == 8152)
                             {
                                 System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportError8152, errorMsg), SystemVariables.ApplicationProductName,
+                                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                            }
+                            else
+                            {
+                                System.Windows.Forms.MessageBox.Show(errorMsg, SystemVariables.ApplicationProductName,
                                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
                             }
                         }
@@ -473,8 +482,9 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                // Always cleared, including on cancel and error, so the commands can run again.
-                _isLoading = false;
+                // Cleared by the call that set it, including on cancel and error, so the commands can run again.
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
