@@ -550,7 +550,7 @@ namespace Palladium.ViewModels.ControlPanel
                 // Target types are saved straight from the grid rows for the selected index.
                 if (BudgetItemSelectedIndex == 0 || BudgetItemSelectedIndex == 1)
                 {
-                    SaveBudget();
+                    await SaveBudgetAsync();
                 }
                 else
                 {
@@ -811,6 +811,7 @@ namespace Palladium.ViewModels.ControlPanel
                             Period11 = data.Period11,
                             Period12 = data.Period12
                         });
+                    OriginalbudgetTargetEntitiesWithoutAcctTypeFilter = new ObservableCollection<BudgetTargetDisplayEntity>(BudgetTargetDisplayEntities);
                     break;
                 //Sales person
                 case 3:
@@ -834,6 +835,7 @@ namespace Palladium.ViewModels.ControlPanel
                             Period11 = data.Period11,
                             Period12 = data.Period12
                         });
+                    OriginalbudgetTargetEntitiesWithoutAcctTypeFilter = new ObservableCollection<BudgetTargetDisplayEntity>(BudgetTargetDisplayEntities);
                     break;
                 //Inventory
                 case 4:
@@ -857,6 +859,7 @@ namespace Palladium.ViewModels.ControlPanel
                             Period11 = data.Period11,
                             Period12 = data.Period12
                         });
+                    OriginalbudgetTargetEntitiesWithoutAcctTypeFilter = new ObservableCollection<BudgetTargetDisplayEntity>(BudgetTargetDisplayEntities);
                     break;
             }
         }
@@ -1001,13 +1004,20 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void LoadGLDeptBudgetData(bool isShowInctive = true)
         {
-            var acctBudgetEntities = await _budgetsTargetsdb.GetAllBudgetsList(IsGLAccount);
-            BudgetEntities = new ObservableCollection<AcctBudgetEntity>(acctBudgetEntities);
-
-            if (!isShowInctive)
+            try
             {
-                // Replaces the list with a new collection that holds only active budgets.
-                BudgetEntities = new ObservableCollection<AcctBudgetEntity>(BudgetEntities.Where(X => X.IsInactive == false));
+                var acctBudgetEntities = await _budgetsTargetsdb.GetAllBudgetsList(IsGLAccount);
+                BudgetEntities = new ObservableCollection<AcctBudgetEntity>(acctBudgetEntities);
+
+                if (!isShowInctive)
+                {
+                    // Replaces the list with a new collection that holds only active budgets.
+                    BudgetEntities = new ObservableCollection<AcctBudgetEntity>(BudgetEntities.Where(X => X.IsInactive == false));
+                }
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
             }
         }
 
@@ -1519,21 +1529,26 @@ namespace Palladium.ViewModels.ControlPanel
         {
             try
             {
-                // Saves the unfiltered snapshot, not the grid, so that rows hidden by the
-                // account-type filter or search are kept.
-                await _budgetsTargetsdb.SaveMultiBudgets(OriginalbudgetTargetEntitiesWithoutAcctTypeFilter, IsGLAccount,
-                    BudgetName, BudgetDescription, _isEdit, IsInactive);
-
-                LoadGLDeptBudgetData();
-
-                // After the first successful save, later saves of the same form update that budget
-                // instead of creating it again.
-                _isEdit = true;
+                await SaveBudgetAsync();
             }
             catch (Exception ex)
             {
-                throw ex;
+                ErrorDialog.ShowDialog(ex);
             }
+        }
+
+        private async Task SaveBudgetAsync()
+        {
+            // Saves the unfiltered snapshot, not the grid, so that rows hidden by the
+            // account-type filter or search are kept.
+            await _budgetsTargetsdb.SaveMultiBudgets(OriginalbudgetTargetEntitiesWithoutAcctTypeFilter, IsGLAccount,
+                BudgetName, BudgetDescription, _isEdit, IsInactive);
+
+            LoadGLDeptBudgetData();
+
+            // After the first successful save, later saves of the same form update that budget
+            // instead of creating it again.
+            _isEdit = true;
         }
 
         #endregion
@@ -1614,32 +1629,32 @@ namespace Palladium.ViewModels.ControlPanel
                     // or if any period cell contains a letter. The remaining rows are the only
                     // ones applied. Field<string> expects the cells to be read as strings.
                     var wrongData = dt.AsEnumerable().Where(row =>
-                         row.Field<string>(0).Contains("=") ||
-                         row.Field<string>(1).Contains("=") ||
-                         row.Field<string>(2).Contains("=") ||
-                         row.Field<string>(3).Contains("=") ||
-                         row.Field<string>(4).Contains("=") ||
-                         row.Field<string>(5).Contains("=") ||
-                         row.Field<string>(6).Contains("=") ||
-                         row.Field<string>(7).Contains("=") ||
-                         row.Field<string>(8).Contains("=") ||
-                         row.Field<string>(9).Contains("=") ||
-                         row.Field<string>(10).Contains("=") ||
-                         row.Field<string>(11).Contains("=") ||
-                         row.Field<string>(12).Contains("=") ||
-                         row.Field<string>(13).Contains("=") ||
-                         Regex.Matches(row.Field<string>(2).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(3).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(4).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(5).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(6).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(7).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(8).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(9).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(10).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(11).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(12).ToString(), "[a-zA-Z]").Count > 0 ||
-                         Regex.Matches(row.Field<string>(13).ToString(), "[a-zA-Z]").Count > 0
+                         (row.Field<string>(0) ?? "").Contains("=") ||
+                         (row.Field<string>(1) ?? "").Contains("=") ||
+                         (row.Field<string>(2) ?? "").Contains("=") ||
+                         (row.Field<string>(3) ?? "").Contains("=") ||
+                         (row.Field<string>(4) ?? "").Contains("=") ||
+                         (row.Field<string>(5) ?? "").Contains("=") ||
+                         (row.Field<string>(6) ?? "").Contains("=") ||
+                         (row.Field<string>(7) ?? "").Contains("=") ||
+                         (row.Field<string>(8) ?? "").Contains("=") ||
+                         (row.Field<string>(9) ?? "").Contains("=") ||
+                         (row.Field<string>(10) ?? "").Contains("=") ||
+                         (row.Field<string>(11) ?? "").Contains("=") ||
+                         (row.Field<string>(12) ?? "").Contains("=") ||
+                         (row.Field<string>(13) ?? "").Contains("=") ||
+                         Regex.Matches(row.Field<string>(2) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(3) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(4) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(5) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(6) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(7) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(8) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(9) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(10) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(11) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(12) ?? "", "[a-zA-Z]").Count > 0 ||
+                         Regex.Matches(row.Field<string>(13) ?? "", "[a-zA-Z]").Count > 0
                         ).ToList();
 
                     // If every row was rejected, CopyToDataTable throws here, and nothing is
