@@ -364,10 +364,9 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     if (SelectedSettingEntity != null && SelectedSettingEntity.ID != 0)
                     {
-                        // Not awaited: UserEntities may still hold the previous list when the
-                        // lookup below runs, so SelectedUserName can come back null until a later
-                        // pass.
-                        getUserListForCashGuard(SelectedSettingEntity.ID);
+                        // Awaited so UserEntities holds this setting's list when the lookup below
+                        // runs.
+                        UserEntities = new ObservableCollection<UserEntity>(await _cashGuardSettingDB.GetUserListForCashGuard(SelectedSettingEntity.ID));
                         // Configtype is set before the other fields because its setter overwrites
                         // COM port, IP and port; reversing the order would lose the stored values.
                         Configtype = SelectedSettingEntity.ConfigType;
@@ -381,8 +380,8 @@ namespace Palladium.ViewModels.ControlPanel
                 else
                 {
                     // ID 0 requests the user list for a new setting. Like the edit branch, it is
-                    // not awaited before FirstOrDefault below.
-                    getUserListForCashGuard(0);
+                    // awaited before FirstOrDefault below.
+                    UserEntities = new ObservableCollection<UserEntity>(await _cashGuardSettingDB.GetUserListForCashGuard(0));
                     // Add always starts in COM mode with empty port and address and port 8080,
                     // overriding the API default set in the constructor.
                     Configtype = (int)CashGuardConfigType.COM;
