@@ -366,6 +366,7 @@ namespace Palladium.ViewModels.ControlPanel
                     }
                 }
                 ValidationforPromptek();
+                bool updateAssets = false;
 
                 // DepreciationCalculationMethod holds the value read at PageLoad. Only the change
                 // from 2 (Daily) to 1 (Monthly) needs confirmation. Declining puts the method back
@@ -374,9 +375,9 @@ namespace Palladium.ViewModels.ControlPanel
                 {
                     if (MessageBox.Show("Changing depreciation method from Daily to Monthly will change all assets Depreciate From date as first date of month." + Environment.NewLine + Environment.NewLine + SystemVariables.PL_MessageDisplay, SystemVariables.ApplicationProductName, MessageBoxButton.YesNo, MessageBoxImage.Question) == MessageBoxResult.Yes)
                     {
-                        // This rewrites the assets before the options row is saved, so a later
-                        // validation failure leaves the assets already changed.
-                        await _companyOptionsdb.UpdateAssets();
+                        // The assets are rewritten only after all validation passes and the
+                        // options row is saved.
+                        updateAssets = true;
                     }
                     else
                     {
@@ -417,6 +418,10 @@ namespace Palladium.ViewModels.ControlPanel
                 // Everything after this point is persistence and normalisation. The validation
                 // helpers above must run first so that a rejected save writes nothing.
                 await _companyOptionsdb.AddCompanyOptions(CoOptEntity);
+                if (updateAssets)
+                {
+                    await _companyOptionsdb.UpdateAssets();
+                }
 
                 // The grid binds to InverseDisableSMS, while the stored flag keeps the opposite
                 // meaning.
