@@ -241,14 +241,21 @@ namespace Palladium.ViewModels.ControlPanel
         }
 
         /// <summary>
-        /// Unlike the other loaders, a failure here is not caught and escapes the async void
-        /// method.
+        /// As with the other loaders, a failure here is caught and shown in the error dialog
+        /// instead of escaping the async void method.
         /// </summary>
         public async void GetBinBagData()
         {
-            var ac = await _companyOptionsdb.GetBagSize();
-            BinBagEntities = new ObservableCollection<OptBagSizeEntity>(ac);
-            ValidateGridAddNewIfNeeded();
+            try
+            {
+                var ac = await _companyOptionsdb.GetBagSize();
+                BinBagEntities = new ObservableCollection<OptBagSizeEntity>(ac);
+                ValidateGridAddNewIfNeeded();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         /// <summary>
@@ -410,7 +417,16 @@ namespace Palladium.ViewModels.ControlPanel
                     if (SelectedESDCountry == CountryTeleCodesEnum.Kenya.ToString())
                     {
                         // Kenya must have tax codes A to E configured before setup can start.
-                        var iscontainEFDList = new ObservableCollection<TaxCodeEntity>(await new ZambiaEFDRegisterConfigDB().GetAllTaxCodes());
+                        ObservableCollection<TaxCodeEntity> iscontainEFDList;
+                        try
+                        {
+                            iscontainEFDList = new ObservableCollection<TaxCodeEntity>(await new ZambiaEFDRegisterConfigDB().GetAllTaxCodes());
+                        }
+                        catch (Exception ex)
+                        {
+                            ErrorDialog.ShowDialog(ex, false);
+                            return;
+                        }
 
                         var isDataExist = false;
                         var missingTaxCodes = string.Empty;
