@@ -16,19 +16,18 @@ namespace Palladium.ViewModels.ControlPanel
 
          #region Define Properties
         /// <summary>
-        /// The WA property reads and writes _apDropDownFieldAddVisibility rather than a field with
-        /// a WA name. Any other member using that field shares this state, but only this property
-        /// raises a notification under the WA name.
+        /// The WA property reads and writes its own _waDropDownFieldAddVisibility member, so its
+        /// state is kept apart from the AP and AR variants.
         /// </summary>
         public bool WADropDownFieldAddVisibility
         {
             get
             {
-                return _apDropDownFieldAddVisibility;
+                return _waDropDownFieldAddVisibility;
             }
             set
             {
-                _apDropDownFieldAddVisibility = value;
+                _waDropDownFieldAddVisibility = value;
                 // No setter in this class compares the old and new value, so every assignment
                 // raises PropertyChanged, even when the value is unchanged. Code that reacts to
                 // these notifications must tolerate repeats.
