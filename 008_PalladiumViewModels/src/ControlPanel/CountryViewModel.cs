@@ -1,4 +1,5 @@
 using GalaSoft.MvvmLight.CommandWpf;
+using Palladium.CustomControls;
 using Palladium.DataAccess.Repository.ControlPanel;
 using Palladium.Entities;
 using System;
@@ -116,18 +117,32 @@ namespace Palladium.ViewModels.ControlPanel
 
         public async void GetCountries()
         {
-            // Not wrapped in try/catch, so a load failure escapes this async void method.
-            var customerRpts = await _countrydb.GetCountryList();
-            CountryEntities = new ObservableCollection<CountryEntity>(customerRpts);
+            // A load failure is reported to the user instead of escaping this async void method.
+            try
+            {
+                var customerRpts = await _countrydb.GetCountryList();
+                CountryEntities = new ObservableCollection<CountryEntity>(customerRpts);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         private async void SaveCountries()
         {
             // Sends the full CountryEntities collection, including unedited rows.
-            await _countrydb.SaveCountries(CountryEntities);
-            // The form closes only after the save completes; if the save throws, the close is
-            // skipped.
-            CloseAddForm();
+            try
+            {
+                await _countrydb.SaveCountries(CountryEntities);
+                // The form closes only after the save completes; if the save throws, the close is
+                // skipped.
+                CloseAddForm();
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex);
+            }
         }
 
         public void EnableSave()
