@@ -34,6 +34,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         bool _isNewCompany;
         bool _isReadOnlyCode;
+        bool _isInitialLoad = true;
 
         string _searchText;
 
@@ -294,7 +295,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         /// <summary>
         /// The home and foreign collections are created before GetCurrencies. The home-currency
-        /// check below reads them.
+        /// check after the first load reads them.
         /// </summary>
         public CurrencyViewModel()
         {
@@ -315,19 +316,14 @@ namespace Palladium.ViewModels.ControlPanel
             ClosePickerFormCommand = new RelayCommand(ClosePickerForm);
             FilterCommand = new RelayCommand<string>(FilterRecord);
             GetCurrencies();
-
-            if (!HomeCurrencyEntities.Any())
-            {
-                MessageBox.Show(SystemVariables.CurrencyMessage, SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxImage.Asterisk);
-            }
         }
 
         #endregion
 
         #region FUNCTIONS
         /// <summary>
-        /// Closing is refused until at least one home currency exists. The same message is shown at
-        /// construction when none is found.
+        /// Closing is refused until at least one home currency exists. The same message is shown
+        /// after the first load when none is found.
         /// </summary>
         public void CloseForm()
         {
@@ -341,8 +337,8 @@ namespace Palladium.ViewModels.ControlPanel
 
         /// <summary>
         /// In edit mode the code is locked, and the form opens only when a currency is selected.
-        /// Without a selection nothing happens. The update-day and UpdateTime values are not copied
-        /// from the selection.
+        /// Without a selection nothing happens. The update-day and UpdateTime values are copied
+        /// from the selection as well.
         /// </summary>
         public void OpenAddForm(bool isEditForm)
         {
@@ -360,6 +356,14 @@ namespace Palladium.ViewModels.ControlPanel
                     DecimalPlaces = SelectedCurrency.DecimalPlaces;
                     CentsName = SelectedCurrency.CentsName;
                     IsHomeCurrency = SelectedCurrency.IsHomeCurrency;
+                    IsUpdateMon = SelectedCurrency.IsUpdateMon;
+                    IsUpdateTue = SelectedCurrency.IsUpdateTue;
+                    IsUpdateWed = SelectedCurrency.IsUpdateWed;
+                    IsUpdateThu = SelectedCurrency.IsUpdateThu;
+                    IsUpdateFri = SelectedCurrency.IsUpdateFri;
+                    IsUpdateSat = SelectedCurrency.IsUpdateSat;
+                    IsUpdateSun = SelectedCurrency.IsUpdateSun;
+                    UpdateTime = SelectedCurrency.UpdateTime;
                     eventOpenAddForm?.Invoke(isEditForm);
                 }
             }
@@ -431,6 +435,15 @@ namespace Palladium.ViewModels.ControlPanel
 
                 HomeCurrencyEntities = new ObservableCollection<CurrencyEntity>(CurrencyEntities.Where(A => A.IsHomeCurrency));
                 ForeignCurrencyEntities = new ObservableCollection<CurrencyEntity>(CurrencyEntities.Where(A => !A.IsHomeCurrency));
+
+                if (_isInitialLoad)
+                {
+                    _isInitialLoad = false;
+                    if (!HomeCurrencyEntities.Any())
+                    {
+                        MessageBox.Show(SystemVariables.CurrencyMessage, SystemVariables.ApplicationProductName, MessageBoxButton.OK, MessageBoxImage.Asterisk);
+                    }
+                }
 
                 // When there are no foreign currencies, SelectedCurrency keeps its previous value.
                 if (ForeignCurrencyEntities.Any())
