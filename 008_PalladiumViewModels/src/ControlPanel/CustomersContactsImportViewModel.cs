@@ -104,9 +104,9 @@ namespace Palladium.ViewModels.ControlPanel
 
         public CustomersContactsImportViewModel()
         {
-            // Overwrites a global setting whenever this view model is created, which affects every
-            // other screen that reads it.
-            SystemVariables.PL_HomeCurrencyCode = "ZAR";
+            // Sets the global default only when no home currency is configured yet.
+            if (string.IsNullOrEmpty(SystemVariables.PL_HomeCurrencyCode))
+                SystemVariables.PL_HomeCurrencyCode = "ZAR";
             _customerContactsImportDB = new CustomerContactsImportDB();
             GetCustomersCommand = new RelayCommand(BindCustomerContacts);
             LoadFileCommand = new RelayCommand(LoadFile);
@@ -131,6 +131,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void BindCustomerContacts()
         {
+            var ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -140,6 +141,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleCustomerContactEntities = true;
 
                 await Task.Run(async () =>
@@ -181,7 +183,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                     EventUpdateProgressStatus?.Invoke("");
             }
@@ -252,11 +255,13 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void ImportFile()
         {
+            var ownsLoad = false;
             try
             {
                 if (_isLoading)
                     return;
                 _isLoading = true;
+                ownsLoad = true;
 
                 var insertCount = 0;
                 var updateCount = 0;
@@ -278,7 +283,8 @@ namespace Palladium.ViewModels.ControlPanel
                     {
                         // The explicit 15-minute timeout lets large contact files finish before
                         // the transaction aborts.
-                        using (var scope = new System.Transactions.TransactionScope(System.Transactions.TransactionScopeOption.Required, TimeSpan.FromMinutes(15)))
+                        using (var scope = new System.Transactions.TransactionScope(System.Transactions.TransactionScopeOption.Required, TimeSpan.FromMinutes(15),
+                            System.Transactions.TransactionScopeAsyncFlowOption.Enabled))
                         {
                             foreach (CustomerContactsEntity item in CustomerContactEntities)
                             {
@@ -348,9 +354,14 @@ namespace Palladium.ViewModels.ControlPanel
                             System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportError8152, errorMsg), SystemVariables.ApplicationProductName,
                                 System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation);
                         }
+                        else
+                        {
+                            System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName,
+                                System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation);
+                        }
 
                         // Returning here skips the count summary, so a failed import shows only
-                        // the error dialog, or no dialog for other error numbers.
+                        // the error dialog.
                         return;
                     }
 
@@ -376,7 +387,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
