@@ -117,6 +117,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void BindCustomersLoc()
         {
+            bool ownsLoad = false;
             try
             {
                 // A request during a load is ignored, and _isReturn keeps the running load's
@@ -128,6 +129,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleCustomerLocEntities = true;
 
                 await Task.Run(async () =>
@@ -169,7 +171,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
 
                 if (!_isReturn)
                 {
@@ -247,6 +250,7 @@ namespace Palladium.ViewModels.ControlPanel
             // Upper limit for Distance, inclusive; it matches the number quoted in the error
             // message below, so change both together.
             int maxDistance = 9999999;
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -255,6 +259,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 int itemIndex = 0;
                 int insertCount = 0;
                 int updateCount = 0;
@@ -288,7 +293,7 @@ namespace Palladium.ViewModels.ControlPanel
                     {
                         // All rows share one transaction with a 15-minute timeout; without
                         // Complete, disposal rolls everything back.
-                        using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                        using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                         {
                             foreach (var itm in CustomerLocEntities)
                             {
@@ -347,7 +352,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                         // Reads the number between the first space and the first colon as the
                         // error code, e.g. "Error 8152: text" gives 8152. Other codes show
-                        // nothing.
+                        // the reply text.
                         int exceptionCode = Convert.ToInt16(importResult.Substring(importResult.ToLower().IndexOf(' ') + 1, importResult.IndexOf(':') - importResult.IndexOf(' ') - 1));
                         var exceptionMessage = importResult.Substring(importResult.IndexOf(':') + 2);
 
@@ -358,6 +363,10 @@ namespace Palladium.ViewModels.ControlPanel
                         else if (exceptionCode == 8152)
                         {
                             System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ImportError8152, exceptionMessage), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                        }
+                        else
+                        {
+                            System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                         }
                     }
                     else
@@ -380,7 +389,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
