@@ -99,8 +99,11 @@ namespace Palladium.ViewModels.ControlPanel
         public CustomersImportExportItemsViewModel(string custName = "")
         {
             customerName = custName;
-            // Sets a shared, process-wide value each time this view model is created.
-            SystemVariables.PL_HomeCurrencyCode = "ZAR";
+            // Sets a shared, process-wide default only when no home currency is configured.
+            if (string.IsNullOrEmpty(SystemVariables.PL_HomeCurrencyCode))
+            {
+                SystemVariables.PL_HomeCurrencyCode = "ZAR";
+            }
             _customerItemsImportExportDB = new CustomerItemsImportExportDB();
             GetCustomersItemsCommand = new RelayCommand(BindCustomerItems);
             LoadFileCommand = new RelayCommand(LoadFile);
@@ -217,6 +220,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void ImportFile()
         {
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading == true)
@@ -224,6 +228,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 int itemIndex = 0;
                 int insertCount = 0;
                 int updateCount = 0;
@@ -239,9 +244,9 @@ namespace Palladium.ViewModels.ControlPanel
                         await Task.Run(async () =>
                         {
                             // The scope is created inside Task.Run and awaits inside its using
-                            // block without async flow enabled, so it must be completed and
-                            // disposed on the thread that created it for the commit to hold.
-                            using (TransactionScope scope = new TransactionScope())
+                            // block with async flow enabled, so it may be completed and
+                            // disposed on a different thread than the one that created it.
+                            using (TransactionScope scope = new TransactionScope(TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 foreach (var itemsData in CustomerItemsEntities)
                                 {
@@ -290,8 +295,8 @@ namespace Palladium.ViewModels.ControlPanel
                                 EventUpdateProgressStatus("");
                             }
                             // Reads the number between the first space and the first colon as the
-                            // error code; 547 and 8152 get specific messages, other codes show no
-                            // message. Convert.ToInt16 throws on values outside the Int16 range,
+                            // error code; 547 and 8152 get specific messages, other codes show the
+                            // raw text. Convert.ToInt16 throws on values outside the Int16 range,
                             // which goes to the catch below.
                             int errorCode = Convert.ToInt16(importResult.Substring(importResult.ToLower().IndexOf(' ') + 1, importResult.IndexOf(':') - (importResult.IndexOf(' ') + 1)));
                             var result = importResult.Substring(importResult.IndexOf(':') + 1);
@@ -302,6 +307,10 @@ namespace Palladium.ViewModels.ControlPanel
                             else if (errorCode == 8152)
                             {
                                 System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportError8152, result), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                            }
+                            else
+                            {
+                                System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             }
                         }
                         else
@@ -327,9 +336,10 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                // Clears the guard on every exit, including cancelling the confirmation or having
-                // no rows.
-                _isLoading = false;
+                // Clears the guard on every exit of the call that set it, including cancelling the
+                // confirmation or having no rows.
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
         /// <summary>
