@@ -155,9 +155,10 @@ namespace Palladium.ViewModels.ControlPanel
 
         public CustomersImportExportViewModel()
         {
-            // This overwrites the shared home currency code every time the screen is built.
+            // This sets the shared home currency code only when none is set yet.
             // ImportFile and the journal entries read that value later.
-            SystemVariables.PL_HomeCurrencyCode = "ZAR";
+            if (string.IsNullOrWhiteSpace(SystemVariables.PL_HomeCurrencyCode))
+                SystemVariables.PL_HomeCurrencyCode = "ZAR";
 
             _currencydb = new CurrencyDB();
             _commonAccessDB = new CommonAccessDB();
@@ -179,6 +180,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void BindCustomers()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second request while a load is running returns at once. _isReturn stops that
@@ -192,6 +194,7 @@ namespace Palladium.ViewModels.ControlPanel
 
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleCustomerEntities = true;
 
                 await Task.Run(async () =>
@@ -258,7 +261,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
 
                 if (!_isReturn && EventUpdateProgressStatus != null)
                 {
@@ -358,8 +362,8 @@ namespace Palladium.ViewModels.ControlPanel
                     }
 
                     // After a file is loaded, the baseline for account comparisons is the
-                    // spreadsheet itself, not the database data shown by BindCustomers.
-                    dtOldCustomerData = ExcelTable;
+                    // customers' accounts as stored in the database when the file was loaded.
+                    dtOldCustomerData = _customersImportExportDB.GetCustomersWithAccountNumbers().ToDataTable();
                     _lstExcelData = CommonFunctions.ConvertTo<CustomerEntity>(ExcelTable, false, true);
 
                     CustomerEntities = new ObservableCollection<CustomerEntity>(_lstExcelData);
@@ -382,6 +386,8 @@ namespace Palladium.ViewModels.ControlPanel
         {
             List<CustomerEntity> allCustomerEntities = new List<CustomerEntity>();
             bool blnAllowControlAccAR = false;
+            bool ownsLoad = false;
+            bool blnJournalsPosted = false;
 
             try
             {
@@ -391,6 +397,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
 
                 _isLoading = true;
+                ownsLoad = true;
 
                 int itemIndex = 0, itemIndexEmail=0;
 
@@ -531,7 +538,7 @@ namespace Palladium.ViewModels.ControlPanel
                             // The transaction allows up to 15 minutes. It commits only when the
                             // last import result has no "Error", so one failed row rolls back
                             // every row.
-                            using (var scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                            using (var scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 foreach (CustomerEntity item in CustomerEntities)
                                 {
@@ -586,7 +593,7 @@ namespace Palladium.ViewModels.ControlPanel
                             var errorMessage = importResult.Substring(importResult.IndexOf(':') + 1);
 
                             // Only these two numbers show a specific message. Any other error
-                            // returns after clearing the progress text and shows nothing.
+                            // shows the returned error text.
                             if (errorMessageNumber == 547)
                             {
                                 System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportVendError547, errorMessage), SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
@@ -594,6 +601,10 @@ namespace Palladium.ViewModels.ControlPanel
                             else if (errorMessageNumber == 8152)
                             {
                                 System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportError8152, errorMessage), SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
+                            }
+                            else
+                            {
+                                System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning);
                             }
 
                             return;
@@ -678,6 +689,7 @@ namespace Palladium.ViewModels.ControlPanel
                                         // checked. Both later calls work on accounts that are
                                         // already balanced.
                                         _customersImportExportDB.CreateJournalEntriesToBalanceAccounts(toCustomerAccounts, fromCustomersAccounts);
+                                        blnJournalsPosted = true;
                                         _customersImportExportDB.UpdateAccountsFlags(updatedListForAccounts, oldListForAccounts, diffListForAccounts);
                                         _customersImportExportDB.CheckARDepositFlagUpdatedCorrectly(tupleDefaultAccounts.Item1, tupleDefaultAccounts.Item2);
                                     }
@@ -714,10 +726,9 @@ namespace Palladium.ViewModels.ControlPanel
 
                                 foreach (var cust in CustomerEntities)
                                 {
-                                    // A customer counts as new when its name was not in the
-                                    // pre-import list. This check uses the name, not the customer
-                                    // number.
-                                    if (!TempList.Where(x => x.CustomerName == cust.CustomerName).Any())
+                                    // A customer counts as new when its customer number was not in
+                                    // the pre-import list.
+                                    if (!TempList.Where(x => x.CustomerNumber == cust.CustomerNumber).Any())
                                     {
                                         KenyaSendCustomerRequestEntity itemCust = new KenyaSendCustomerRequestEntity();
 
@@ -759,8 +770,9 @@ namespace Palladium.ViewModels.ControlPanel
             catch (Exception ex)
             {
                 // Restores every customer's accounts from the pre-import snapshot when balancing
-                // is allowed. The non-short-circuit & evaluates both conditions.
-                if (CustomerEntities.Count > 0 & blnAllowControlAccAR)
+                // is allowed and no journals were posted. The non-short-circuit & evaluates all
+                // conditions.
+                if (CustomerEntities.Count > 0 & blnAllowControlAccAR & !blnJournalsPosted)
                 {
                     _customersImportExportDB.UpdateCustomersAccounts(allCustomerEntities);
                 }
@@ -774,7 +786,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
