@@ -785,8 +785,17 @@ namespace Palladium.ViewModels.ControlPanel
         private async void ReInstallSP()
         {
             ManualResetEvent syncEvent = new ManualResetEvent(false);
-            String connectionString = await _dataIntegrityDB.GetConnection();
-            var connection = new SqlConnection(connectionString);
+            SqlConnection connection;
+            try
+            {
+                String connectionString = await _dataIntegrityDB.GetConnection();
+                connection = new SqlConnection(connectionString);
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+                return;
+            }
             try
             {
                 ProgressBarHelper.ShowProgressBar(SystemVariables.ApplicationProductName, SystemVariables.RunningScriptsMessage);
@@ -848,8 +857,15 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void RefreshLocations()
         {
-            /////Create data model from list of locations
-            InvExtBinEntities = new ObservableCollection<InvExtBinEntity>(await _dataIntegrityDB.GetCheckIntegrityLocations());
+            try
+            {
+                /////Create data model from list of locations
+                InvExtBinEntities = new ObservableCollection<InvExtBinEntity>(await _dataIntegrityDB.GetCheckIntegrityLocations());
+            }
+            catch (Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         /// <summary>
