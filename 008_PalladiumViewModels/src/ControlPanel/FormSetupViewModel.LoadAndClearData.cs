@@ -237,7 +237,7 @@ namespace Palladium.ViewModels.ControlPanel
             IsOkayButtonEnable = true;
             SODocName = string.Empty;
             SODocForm = string.Empty;
-            CboInvDocNameSelectedIndex = -1;
+            CboSODocNameSelectedIndex = -1;
             IsCboSODocTypeEnable = true;
             SoDOCSelectedIndex = -1;
             CboSODocPrinterSelectedIndex = -1;
