@@ -427,8 +427,8 @@ namespace Palladium.ViewModels.ControlPanel
         }
 
         /// <summary>
-        /// In global mode this picks the invoice type index from the current doc set whose name
-        /// matches the chosen combo entry. Outside global mode vName stays empty, so only a set
+        /// Outside global mode this picks the invoice type index from the current doc set whose
+        /// name matches the chosen combo entry. In global mode vName stays empty, so only a set
         /// with an empty name could match.
         /// </summary>
         public void InvoiceDocNameChange()
@@ -436,7 +436,7 @@ namespace Palladium.ViewModels.ControlPanel
             try
             {
                 string vName = string.Empty;
-                if (IsGlobalSetsLoaded)
+                if (!IsGlobalSetsLoaded)
                 {
                     if (CboInvDocNameSelectedIndex >= 0) vName = FormInvDocsNameList[CboInvDocNameSelectedIndex];
                 }
@@ -478,7 +478,7 @@ namespace Palladium.ViewModels.ControlPanel
             try
             {
                 string vName = string.Empty;
-                if (IsGlobalSetsLoaded)
+                if (!IsGlobalSetsLoaded)
                 {
                     if (CboReceiptDocNameSelectedIndex >= 0)
                         vName = FormReceiptDocsNameList[CboReceiptDocNameSelectedIndex];
