@@ -190,7 +190,7 @@ namespace Palladium.ViewModels.ControlPanel
             try
             {
                 string pSODocName = string.Empty;
-                if (IsGlobalSetsLoaded && CboSODocNameSelectedIndex >= 0)
+                if (IsGlobalSetsLoaded == false && CboSODocNameSelectedIndex >= 0)
                     pSODocName = FormSODocsNameList[CboSODocNameSelectedIndex];
 
                 for (int i = 0; i <= _CurrentFormDocSets.Count - 1; i++)
