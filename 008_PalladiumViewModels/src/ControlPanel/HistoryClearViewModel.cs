@@ -299,9 +299,16 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void ClearHistory()
         {
-            await _historyCleardb.UpdateHistory();
-            SystemVariables.PL_HistoryOn = false;
-            CloseForm();
+            try
+            {
+                await _historyCleardb.UpdateHistory();
+                SystemVariables.PL_HistoryOn = false;
+                CloseForm();
+            }
+            catch (Exception exc)
+            {
+                ErrorDialog.ShowDialog(exc);
+            }
         }
 
         public void CloseForm()
