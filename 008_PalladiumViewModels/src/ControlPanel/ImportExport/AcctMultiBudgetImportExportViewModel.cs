@@ -478,7 +478,7 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
 									throw new ImportArgumentException(string.Format(ExceptionMessage.MissingExcelColMessage, _arrayFields[i]));
 							}
 						}
-						if (++i == 25)
+						if (++i == _arrayFields.Length)
 						{
 							break;
 						}
@@ -497,34 +497,34 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
 					// cells, or a letter in the GL number or any period amount. Such rows never
 					// reach the grid and are never validated.
 					var companyList = dt.AsEnumerable()
-						.Where(row => row.Field<string>(0).Contains("=") ||
-									  row.Field<string>(1).Contains("=") ||
-									  row.Field<string>(2).Contains("=") ||
-									  row.Field<string>(3).Contains("=") ||
-									  row.Field<string>(4).Contains("=") ||
-									  row.Field<string>(5).Contains("=") ||
-									  row.Field<string>(6).Contains("=") ||
-									  row.Field<string>(7).Contains("=") ||
-									  row.Field<string>(8).Contains("=") ||
-									  row.Field<string>(9).Contains("=") ||
-									  row.Field<string>(10).Contains("=") ||
-									  row.Field<string>(11).Contains("=") ||
-									  row.Field<string>(12).Contains("=") ||
-									  row.Field<string>(13).Contains("=") ||
-									  row.Field<string>(14).Contains("=") ||
-									  Regex.Matches(row.Field<string>(2).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(3).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(4).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(5).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(6).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(7).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(8).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(9).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(10).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(11).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(12).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(13).ToString(), @"[a-zA-Z]").Count > 0 ||
-									  Regex.Matches(row.Field<string>(14).ToString(), @"[a-zA-Z]").Count > 0)
+						.Where(row => Convert.ToString(row[0]).Contains("=") ||
+									  Convert.ToString(row[1]).Contains("=") ||
+									  Convert.ToString(row[2]).Contains("=") ||
+									  Convert.ToString(row[3]).Contains("=") ||
+									  Convert.ToString(row[4]).Contains("=") ||
+									  Convert.ToString(row[5]).Contains("=") ||
+									  Convert.ToString(row[6]).Contains("=") ||
+									  Convert.ToString(row[7]).Contains("=") ||
+									  Convert.ToString(row[8]).Contains("=") ||
+									  Convert.ToString(row[9]).Contains("=") ||
+									  Convert.ToString(row[10]).Contains("=") ||
+									  Convert.ToString(row[11]).Contains("=") ||
+									  Convert.ToString(row[12]).Contains("=") ||
+									  Convert.ToString(row[13]).Contains("=") ||
+									  Convert.ToString(row[14]).Contains("=") ||
+									  Regex.Matches(Convert.ToString(row[2]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[3]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[4]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[5]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[6]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[7]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[8]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[9]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[10]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[11]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[12]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[13]), @"[a-zA-Z]").Count > 0 ||
+									  Regex.Matches(Convert.ToString(row[14]), @"[a-zA-Z]").Count > 0)
 						.ToList();
 
 					// The rows chosen above are removed. The remaining rows map positionally:
@@ -690,7 +690,8 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
 					using (var scope =
 						new TransactionScope(
 							TransactionScopeOption.Required,
-							new TimeSpan(0, 15, 0)))
+							new TimeSpan(0, 15, 0),
+							TransactionScopeAsyncFlowOption.Enabled))
 					{
 						// When status is shown, only rows whose LoadSuccess equals the success
 						// message are imported. Failed rows stay in the grid and are skipped.
@@ -771,8 +772,8 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
 						importResult.Substring(
 							importResult.ToLower().IndexOf(' ') + 1,
 							importResult.IndexOf(':') - importResult.IndexOf(' ') - 1));
-					// Only 2627 and 8152 get a specific message. Any other error number returns
-					// without a dialog once the status has been cleared.
+					// Only 2627 and 8152 get a specific message. Any other error number shows the
+					// error text returned by the import.
 					if (errNo == 2627)
 					{
 						MessageBox.Show(
@@ -785,6 +786,14 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
 					{
 						MessageBox.Show(
 							String.Format(SystemVariables.ImportError8152, importRslt),
+							SystemVariables.ApplicationProductName,
+							MessageBoxButtons.OK,
+							MessageBoxIcon.Warning);
+					}
+					else
+					{
+						MessageBox.Show(
+							importResult,
 							SystemVariables.ApplicationProductName,
 							MessageBoxButtons.OK,
 							MessageBoxIcon.Warning);
