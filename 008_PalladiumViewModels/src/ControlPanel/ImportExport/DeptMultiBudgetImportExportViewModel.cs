@@ -495,24 +495,24 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
                     dt = dt.Rows.Cast<DataRow>().Where(row => !row.ItemArray.All(field =>
                          field is System.DBNull || string.IsNullOrWhiteSpace(field as string))).CopyToDataTable();
                     // collect the rows which have a formula in any column or letters in a numeric column
-                    List<DataRow> list = dt.AsEnumerable().Where(row => row.Field<string>(0).Contains("=") || row.Field<string>(1).Contains("=") || row.Field<string>(2).Contains("=") || row.Field<string>(3).Contains("=")
-                        || row.Field<string>(4).Contains("=") || row.Field<string>(5).Contains("=") || row.Field<string>(6).Contains("=") || row.Field<string>(7).Contains("=") || row.Field<string>(8).Contains("=")
-                        || row.Field<string>(9).Contains("=") || row.Field<string>(10).Contains("=") || row.Field<string>(11).Contains("=") || row.Field<string>(12).Contains("=") || row.Field<string>(13).Contains("=")
-                        || row.Field<string>(14).Contains("=") || row.Field<string>(15).Contains("=")
-                        || Regex.Matches(row.Field<string>(2).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(3).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(4).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(5).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(6).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(7).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(8).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(9).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(10).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(11).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(12).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(13).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(14).ToString(), "[a-zA-Z]").Count > 0
-                        || Regex.Matches(row.Field<string>(15).ToString(), "[a-zA-Z]").Count > 0
+                    List<DataRow> list = dt.AsEnumerable().Where(row => (row.Field<string>(0) ?? string.Empty).Contains("=") || (row.Field<string>(1) ?? string.Empty).Contains("=") || (row.Field<string>(2) ?? string.Empty).Contains("=") || (row.Field<string>(3) ?? string.Empty).Contains("=")
+                        || (row.Field<string>(4) ?? string.Empty).Contains("=") || (row.Field<string>(5) ?? string.Empty).Contains("=") || (row.Field<string>(6) ?? string.Empty).Contains("=") || (row.Field<string>(7) ?? string.Empty).Contains("=") || (row.Field<string>(8) ?? string.Empty).Contains("=")
+                        || (row.Field<string>(9) ?? string.Empty).Contains("=") || (row.Field<string>(10) ?? string.Empty).Contains("=") || (row.Field<string>(11) ?? string.Empty).Contains("=") || (row.Field<string>(12) ?? string.Empty).Contains("=") || (row.Field<string>(13) ?? string.Empty).Contains("=")
+                        || (row.Field<string>(14) ?? string.Empty).Contains("=") || (row.Field<string>(15) ?? string.Empty).Contains("=")
+                        || Regex.Matches(row.Field<string>(2) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(3) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(4) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(5) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(6) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(7) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(8) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(9) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(10) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(11) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(12) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(13) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(14) ?? string.Empty, "[a-zA-Z]").Count > 0
+                        || Regex.Matches(row.Field<string>(15) ?? string.Empty, "[a-zA-Z]").Count > 0
                         ).ToList();
                     // Generate a table without those rows
                     dt = dt.AsEnumerable().Except(list).CopyToDataTable();
@@ -601,7 +601,7 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
                     // Every row shares one ambient transaction with a 15-minute timeout. Unless
                     // Complete is called, disposing the scope rolls back every row written in this
                     // run.
-                    using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                    using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                     {
                         // If validation has not run (ShowStatus false), every grid row is
                         // imported. Otherwise only rows whose LoadSuccess equals the success
@@ -673,7 +673,7 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
                     String errorState = importResult.Substring(importResult.IndexOf(':') + 1);
 
                     // 2627 is SQL Server's unique-key violation and 8152 its string-truncation
-                    // error. Other codes end the import with no message after the rollback.
+                    // error. Other codes show the returned error text after the rollback.
                     if (errorCode == 2627)
                     {
                         System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportAccountError2627, importRslt), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -681,6 +681,10 @@ namespace Palladium.ViewModels.ControlPanel.ImportExport
                     else if (errorCode == 8152)
                     {
                         System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportError8152, importRslt), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                    }
+                    else
+                    {
+                        System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                     }
 
                     return;
