@@ -74,8 +74,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     LineNosCommaSeparated = LineNosCommaSeparated.Remove(LineNosCommaSeparated.LastIndexOf(","));
                 }
                 // Line rows come back already costed using the configured GP cost level, cost type
-                // and default inventory location.
-                ObservableCollection<OrderDocDTEntity> grid = new ObservableCollection<OrderDocDTEntity>(await _salesDB.GetOrderDocDTForLoadDoc(_existingSOSQNumber, LineNosCommaSeparated, _defaultOptions.GPCalcInvLevel, _defaultOptions.GPCalcLPP, DefaultInvLocation));
+                // and default inventory location. Discount tax and delivery cost rows are ordered
+                // after the product rows, so SalesEntities and grid share the index i.
+                ObservableCollection<OrderDocDTEntity> grid = new ObservableCollection<OrderDocDTEntity>((await _salesDB.GetOrderDocDTForLoadDoc(_existingSOSQNumber, LineNosCommaSeparated, _defaultOptions.GPCalcInvLevel, _defaultOptions.GPCalcLPP, DefaultInvLocation)).OrderBy(x => x.DiscountTax || x.DelCost));
                
                 if (orderDocEntity != null)
                 {
@@ -308,9 +309,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 }
                             }
 
-                            // The placeholder is added first and then fetched again by index i, so
-                            // it lines up with grid[i] only while the two collections stay in
-                            // step.
+                            // The placeholder is added first and then fetched again by index i. It
+                            // lines up with grid[i] because the product rows come first.
                             SalesEntity salesEntityItem = new SalesEntity();
                             SalesEntities.Add(salesEntityItem);
                             salesEntityItem = new SalesEntity();
@@ -321,7 +321,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             salesEntityItem.Number = grid[i].PartNumber;
                             salesEntityItem.Location = grid[i].Location;
                             salesEntityItem.Description = grid[i].PartDesc;
-                            salesEntityItem.Qty = grid[i].QtyRemaining;
+                            salesEntityItem.Qty = LineNumbersQty.TryGetValue(grid[i].LineNo, out decimal pickedQty) ? pickedQty : grid[i].QtyRemaining;
                             salesEntityItem.OrigQtyRemain = grid[i].QtyRemaining;
                             salesEntityItem.Unit = grid[i].Unit;
                             salesEntityItem.Type = grid[i].Type;
@@ -619,7 +619,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // decides whether viewing images is enabled.
                     IsViewImagesEnabled = imageCount > 0;
 
-                    // Only the first dimension row for each line is copied. The line gets a new
+                    // Every dimension row for each line is copied. The line gets a new
                     // GUID so that its profile is linked to this new document.
                     InvoiceDocDimensionsEntity invoiceDocDimensionsEntity = dimensionList.Where(x => x.DocLineNo == SalesEntities[i].LineNumber).FirstOrDefault();
                     if (dimensionList != null && dimensionList.Count > 0 && invoiceDocDimensionsEntity != null)
@@ -628,15 +628,18 @@ namespace Palladium.ViewModels.AccountsReceivable
                         LineDimensionProfileEntity lineDimProfile = new LineDimensionProfileEntity();
                         lineDimProfile.DocGUID = SalesEntities[i].TransactionFieldGUID;
 
-                        DimensionsEntity dimEntity = new DimensionsEntity();
-                        dimEntity.LineNo = invoiceDocDimensionsEntity.DimLineNo;
-                        dimEntity.ColNo = invoiceDocDimensionsEntity.DimColNo;
-                        dimEntity.Value = invoiceDocDimensionsEntity.Value;
-                        dimEntity.ColHeading = invoiceDocDimensionsEntity.DimColHeading;
-                        dimEntity.Visible = invoiceDocDimensionsEntity.IsVisible;
-                        dimEntity.AllowEditing = invoiceDocDimensionsEntity.IsAllowEditing;
+                        foreach (InvoiceDocDimensionsEntity dimRow in dimensionList.Where(x => x.DocLineNo == SalesEntities[i].LineNumber))
+                        {
+                            DimensionsEntity dimEntity = new DimensionsEntity();
+                            dimEntity.LineNo = dimRow.DimLineNo;
+                            dimEntity.ColNo = dimRow.DimColNo;
+                            dimEntity.Value = dimRow.Value;
+                            dimEntity.ColHeading = dimRow.DimColHeading;
+                            dimEntity.Visible = dimRow.IsVisible;
+                            dimEntity.AllowEditing = dimRow.IsAllowEditing;
 
-                        lineDimProfile.ProfileItems.Add(dimEntity);
+                            lineDimProfile.ProfileItems.Add(dimEntity);
+                        }
                         DimensionsList.Add(lineDimProfile);
                     }
                 }
@@ -646,10 +649,9 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 for (int i = 0; i < SalesEntities.Count; i++)
                 {
-                    // Serial and lot rows are requested by the collection index i, not by the line
-                    // number. The list is rebuilt for each line and attached to that line as
-                    // UserData.
-                    ObservableCollection<OrderDocDTSerialEntity> grdSns = new ObservableCollection<OrderDocDTSerialEntity>(await _salesDB.GetOrderDocDTSerialDataForLoadDocConversion(_existingSOSQNumber, i));
+                    // Serial and lot rows are requested by the source line number. The list is
+                    // rebuilt for each line and attached to that line as UserData.
+                    ObservableCollection<OrderDocDTSerialEntity> grdSns = new ObservableCollection<OrderDocDTSerialEntity>(await _salesDB.GetOrderDocDTSerialDataForLoadDocConversion(_existingSOSQNumber, SalesEntities[i].LineNumber));
                     _serialNumbers = new List<SerialNumberEntity>();
                     for (int j = 0; j < grdSns.Count; j++)
                     {
