@@ -211,6 +211,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// </summary>
         private async void SaveSalesClickOperation(SalesREPickerViewModel salesREPickerViewModel)
         {
+            try
+            {
             string recurringName = salesREPickerViewModel.NameText;    // InvDocID
             SalesSaveDocSetEntity salesSaveDocSetEntity = new SalesSaveDocSetEntity();
             salesSaveDocSetEntity.SalesREEntity.RecurringName = recurringName;
@@ -350,6 +352,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
             }
             await _salesDB.SaveSalesClickOperation(salesSaveDocSetEntity);
+            }
+            catch (Exception ex)
+            {
+                IsLoadingInv = false;
+                ErrorDialog.ShowDialog(ex);
+            }
 
         }
 
