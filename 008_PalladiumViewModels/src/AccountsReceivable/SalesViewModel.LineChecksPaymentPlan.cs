@@ -177,9 +177,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // Validate locations if location is activated for Customer Sale
                     if (!InteropHelper.LocationStuff.ContainsKey(SalesEntities.ElementAt(counter).Location))
                     {
-                        // Cash sales and returns are checked against the customer-return flag; all
-                        // other types use the customer-sale flag.
-                        if (_transactionType == ARSalesType.CashSale || _transactionType == ARSalesType.Return ||
+                        // Returns and negative cash sales are checked against the customer-return
+                        // flag; all other cases use the customer-sale flag.
+                        if (_transactionType == ARSalesType.Return ||
                             (_transactionType == ARSalesType.CashSale && Total < 0))
                         {
                             InteropHelper.LocationStuff.Add(SalesEntities.ElementAt(counter).Location, (invoiceLocationList.Where(l => l.LocName == SalesEntities.ElementAt(counter).Location).Select(x => x.CustReturn)).FirstOrDefault());
