@@ -228,10 +228,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                         EDI = orderInvoiceData.EDI;
                     else
                         EDI = string.Empty;
-                    // Copies the documents attached under the new DocNumber, issued above, to
-                    // _tempGuid.
+                    // Copies the documents attached to the loaded quote to _tempGuid.
                     var doc = new DocumentEntity();
-                    doc.DocumentNumber = DocNumber;
+                    doc.DocumentNumber = docNumber;
                     var documents =
                         new List<DocumentEntity>(await _freehandQuotesDB.DocumentsSearch(doc));
                     await _salesDB.SaveDocumentData(documents, _tempGuid);
