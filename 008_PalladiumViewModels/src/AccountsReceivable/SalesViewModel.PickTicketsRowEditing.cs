@@ -477,12 +477,6 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             if (!IsAllowEditingGridCol) { return; }
             if (SalesEntities == null || SalesEntities.Count == 0) { return; }
-            if (_transactionType == ARSalesType.CreditInvoice || _transactionType == ARSalesType.Invoice)
-            {
-                // On invoices the picked quantities are adjusted before the row goes, while its
-                // data is still present.
-                AdjustQtyOnRowDelete();
-            }
             _isDTLinesChanged = true;
             if (EventGetIndexOfCell != null)
             {
@@ -494,6 +488,12 @@ namespace Palladium.ViewModels.AccountsReceivable
             if (!allowRowChange)
             {
                 return;
+            }
+            if (_transactionType == ARSalesType.CreditInvoice || _transactionType == ARSalesType.Invoice)
+            {
+                // On invoices the picked quantities are adjusted before the row goes, while its
+                // data is still present.
+                AdjustQtyOnRowDelete();
             }
             BackOrderRequest(SelectedRowIndex, true);
             // The buyout counter drives whether the BO cost button is enabled, so it has to drop
