@@ -553,9 +553,8 @@ namespace Palladium.ViewModels.AccountsReceivable
             SetPODAttachedFiles(_pODGuid);
             CustomerPicker = string.Empty;
 
-            // FirstOrDefault throws when _salesEntities is empty, and that exception is not
-            // caught, because this check sits outside the try.
-            if (CustName != null && !string.IsNullOrEmpty(_salesEntities.FirstOrDefault().Number))
+            // An empty _salesEntities is treated as having no part number on the first line.
+            if (CustName != null && !string.IsNullOrEmpty(_salesEntities.FirstOrDefault()?.Number))
             {
                 ChangeCustomer();
                 _isCustomerChanged = false;
@@ -586,6 +585,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             CustomerPickViewModel customerPickViewModel = new CustomerPickViewModel(true, "", false, "", "", false, false, _isInvoice);
                             if (customerPickViewModel.CustomerPickerData.Any(x => x.CustName == CustNameTemp))
                             {
+                                CustName = CustNameTemp;
                                 if (DefaultOptions.AutoInvokeDA && _transactionType == ARSalesType.SalesInvoice)
                                 {
                                     int intReturn = 0;
@@ -642,6 +642,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // method returns without setting a customer.
                                 if (EventOpenCustomerPickerForm.Invoke())
                                 {
+                                    CustName = CustNameTemp;
                                     if (DefaultOptions.AutoInvokeDA && _transactionType == ARSalesType.SalesInvoice)
                                     {
                                         int intReturn = 0;
