@@ -247,6 +247,8 @@ namespace Palladium.ViewModels.AccountsReceivable
         /// <param name="salesREPickerViewModel">The sales re picker view model.</param>
         private async void SaveSalesClickOperation(SalesREPickerViewModel salesREPickerViewModel)
         {
+            try
+            {
             string documentName = salesREPickerViewModel.NameText;
             SalesSaveDocSetEntity salesSaveDocSetEntity = new SalesSaveDocSetEntity();
 
@@ -391,8 +393,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
             }
 
-            // This runs outside any try/catch, so a failed save is not passed to ErrorDialog here.
+            // A failed save is passed to ErrorDialog by the catch below.
             await _salesDB.SaveSalesClickOperation(salesSaveDocSetEntity);
+            }
+            catch (System.Exception ex)
+            {
+                ErrorDialog.ShowDialog(ex, false);
+            }
         }
 
         /// <summary>
