@@ -705,8 +705,8 @@ Friend Class frmCentersAllocations
                     'Determine Total Percent
                     Dim CurrentTotalPercent As Decimal = 0D
                     ' The remaining percent goes to the last row. For example, with 60 already
-                    ' allocated and the new row at 0, it gets 40. A total of 100 or more gives 0.
-                    For Y As Integer = 1 To flxAllocations.Rows.Count - 1
+                    ' allocated in the other rows, it gets 40. An other-rows total of 100 or more gives 0.
+                    For Y As Integer = 1 To LastRow - 1
                         CurrentTotalPercent = CurrentTotalPercent + CDec(flxAllocations.Item(Y, 3))
                     Next
                     Dim RemainingPercent As Decimal = 0D
