@@ -195,10 +195,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 		{
 			if (_isShowNotPickedWarning == true)
 			{
-				// The message box offers only OK, so the No branch that clears the form is never
-				// taken.
 				if (MessageBox.Show(string.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName,
-					MessageBoxButtons.OK, MessageBoxIcon.Asterisk) == DialogResult.No)
+					MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk) == DialogResult.No)
 				{
 					await ClearForm(true);
 					return;
