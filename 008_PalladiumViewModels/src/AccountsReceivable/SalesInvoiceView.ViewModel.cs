@@ -465,7 +465,7 @@ namespace Palladium.ViewModels.AccountsReceivable
             CustomerPicker = string.Empty;
             // The first sales line must have a number for this branch. A new form with an empty
             // first line goes on to the picker flow.
-            if (CustName != null && !string.IsNullOrEmpty(_salesEntities.FirstOrDefault().Number))
+            if (CustName != null && !string.IsNullOrEmpty(_salesEntities.FirstOrDefault()?.Number))
             {
                 ChangeCustomer();
                 _isCustomerChanged = false;
@@ -491,11 +491,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 // In smart search, a name that matches the picker data skips the
                                 // picker dialog. A name with no match opens the dialog.
                                 var model = new CustomerPickViewModel(true, "", false, "", "", false, false, false, false);
-                                // When the typed name matches but AutoInvokeDA does not apply,
-                                // CustName is not assigned here. SetCustomer then works with
-                                // whatever CustName already holds.
                                 if (model.CustomerPickerData.Any(x => x.CustName == CustNameTemp))
                                 {
+                                    CustName = CustNameTemp;
 
                                     if (_defaultOptions.AutoInvokeDA == true && _transactionType == ARSalesType.Invoice)
                                     {
@@ -551,6 +549,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         }
                                         else
                                         {
+                                            CustName = CustNameTemp;
                                             if (_defaultOptions.AutoInvokeDA == true && _transactionType == ARSalesType.Invoice)
                                             {
                                                 try
