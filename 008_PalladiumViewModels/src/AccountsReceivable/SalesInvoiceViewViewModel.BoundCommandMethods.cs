@@ -541,9 +541,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                         line.Cost = item.Cost;
                         line.MarginPercentage = GetLineMarginPercentage(item.Index);
 
-                        // This passes the position in BuyoutCostList, not the grid row. The two
-                        // agree only when buyout lines lead the grid.
-                        GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), BuyoutCostList.IndexOf(item));
+                        // The row index passed here is the edited line's position in the grid.
+                        GridAfterEdit(EnumHelper.GetDescriptionAttribute(SalesFieldName.Qty), SalesEntities.IndexOf(line));
                     }
                     
                     //--> Calc Header Margin
