@@ -729,7 +729,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                 // New optional-field values are saved as suggestions and the lists are reloaded,
                 // so the next entry offers what was just typed.
-                this.SaveOptionalFieldsAutoComplete();
+                await this._salesDB.SaveOptionalFieldsAutoComplete(this.GetOptionalFieldsValue());
                 this.LoadOptionalFieldsAutoComplete();
             }
             catch (Exception ex)
