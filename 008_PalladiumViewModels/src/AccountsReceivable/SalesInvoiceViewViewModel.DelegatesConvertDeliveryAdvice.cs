@@ -446,7 +446,12 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         // Delivery cost lines added before posting are taken out again, so a retry
                         // does not add them a second time.
-                        CommonFunctions.RemoveDeliveryCostLines(SalesEntities.ToList(), false);
+                        var remainingLines = SalesEntities.ToList();
+                        CommonFunctions.RemoveDeliveryCostLines(remainingLines, false);
+                        foreach (var removedLine in SalesEntities.Except(remainingLines).ToList())
+                        {
+                            SalesEntities.Remove(removedLine);
+                        }
                         ValidateGridAddNewIfNeeded(false,false,false); // solve issue on confirmation error, a new row is added
 
                         ErrorDialog.ShowDialog(err);
