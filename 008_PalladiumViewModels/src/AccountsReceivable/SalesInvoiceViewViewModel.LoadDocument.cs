@@ -822,7 +822,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 Discount = isForeign ? item.LineDiscAmtF : item.LineDiscAmt,
                                 IsDiscountTAX = false,
                                 ProjectName = item.ProjNumber,
-                                StockQty = item.Qty,
+                                StockQty = item.StockQty,
                                 StockUnit = Convert.ToString(item.SellFromStock),
                                 OrigSOQtyStock = item.StockQty,
                                 IsInventorySerial = _transactionType != ARSalesType.SalesQuote && item.IsInvSerialType,
