@@ -338,9 +338,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     _oldCustomerName = CustName;
                     CustName = CustNameTemp;
 
-                    // SetCustomer is not awaited, so the line repricing below can run before it
-                    // finishes.
-                    SetCustomer(false);
+                    // SetCustomer is awaited, so the customer's price list has loaded before the
+                    // line repricing below starts.
+                    await SetCustomer(false);
                     GetCustomerDescription();
 
                     IsRecordEnabled = true;
@@ -633,14 +633,13 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                                 _taxNames = new List<string>(oldTax);
 
-                                // The first entry is an empty string, and the cache is added to
-                                // again for every tax name. This relies on InteropHelper.TaxName
-                                // allowing repeated keys for the same part.
+                                // The first entry is an empty string, and each tax name then
+                                // replaces the cached value for the part.
                                 InteropHelper.TaxName.Add(item.Number, string.Empty);
                                 foreach (string s in _taxNames)
                                 {
                                     taxEx.Add(s);
-                                    InteropHelper.TaxName.Add(item.Number, s);
+                                    InteropHelper.TaxName[item.Number] = s;
                                 }
                             }
 
