@@ -249,6 +249,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                                 }
                                                                 credifBlockUser = _authorizationViewModel.SelectedUser.UserName;
                                                             }
+                                                            else
+                                                            {
+                                                                return false;
+                                                            }
 
                                                             if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
                                                             {
@@ -339,6 +343,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                                 break;
                                                             }
                                                             overdueAuthUserName = _authorizationViewModel.SelectedUser.UserName;
+                                                        }
+                                                        else
+                                                        {
+                                                            return false;
                                                         }
 
                                                         if (CommonFunctions.PasswordMatches(_authorizationViewModel.Password, _authorizationViewModel.SelectedUser.Password))
@@ -590,8 +598,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                                                                     {
                                                                         while (true)
                                                                         {
-                                                                            // Closing this dialog stops the save. The overdue
-                                                                            // dialogs above do not do this.
+                                                                            // Closing this dialog stops the save, as the overdue
+                                                                            // dialogs above do.
                                                                             if (!EventOpenAuthorization(_authorizationViewModel))
                                                                             {
                                                                                 return false;
