@@ -191,8 +191,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 }
 
                 ObservableCollection<InvoiceDocParcelsEntity> documentDetailList = null;
-                // Header status "0000" or "0001" lets the parcels be sent; any other status skips
-                // the rest with no message.
+                // Header status "0000" or "0001" lets the parcels be sent; any other status ends in
+                // the connection-failed error.
                 if (statusCode == "0000" || statusCode == "0001")
                 {
                     int parcelCounter = 0;
@@ -211,13 +211,13 @@ namespace Palladium.ViewModels.AccountsReceivable
                     var myWbdLive = new WBDServiceLive.WBDInfo[parcelCounter];
                     var myWbdTest = new WBDService.WBDInfo[parcelCounter];
 
-                    // Orders and stock orders read the order parcel rows; the array size above
-                    // uses the order rows for every non-invoice type as well.
+                    // As with the array size above, every non-invoice type reads the order parcel
+                    // rows.
                     if (_transactionType == ARSalesType.Invoice)
                     {
                         documentDetailList = new ObservableCollection<InvoiceDocParcelsEntity>(invoiceDocParcelsIDList.Where(x => x.InvDocID == DocNumber).ToList());
                     }
-                    else if (_transactionType == ARSalesType.Order || _transactionType == ARSalesType.StockOrder)
+                    else
                     {
                         documentDetailList = new ObservableCollection<InvoiceDocParcelsEntity>(orderDocParcelsIDList.Where(x => x.OrdDocID == DocNumber).ToList());
                     }
@@ -269,8 +269,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                                 var setDwWb = new WBDService.SetWBD();
                                 setDwWb.submitWBD(myWbdTest, ref statusCode2, ref statusMessage3);
                             }
-                            // Reached only when the detail call returns without throwing; the
-                            // detail status values are not examined.
+                            // Reached only when the detail call returns without throwing.
                             _isFlagAdjustingInv = false;
                         }
                         catch (Exception ex)
@@ -303,9 +302,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                             }
                         }
 
-                        // Success is decided by the header status alone: "0001" sends the parcels
-                        // yet ends in the failure message below.
-                        if (statusCode == "0000")
+                        // Success is decided by the parcel-detail status.
+                        if (statusCode2 == "0000")
                         {
                             var markedAsCompleted = false;
 
@@ -337,6 +335,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         throw new InvalidUserOperationException(ExceptionMessage.ConnectionFailedToDawnWing);
                     }
+                }
+                else
+                {
+                    throw new InvalidUserOperationException(ExceptionMessage.ConnectionFailedToDawnWing);
                 }
             }
             catch (Exception ex)
