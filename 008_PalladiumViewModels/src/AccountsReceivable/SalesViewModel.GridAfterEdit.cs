@@ -1221,7 +1221,10 @@ namespace Palladium.ViewModels.AccountsReceivable
                                         if (CommonFunctions.PasswordMatches(this._authorizationViewModel.Password, this._authorizationViewModel.SelectedUser.Password))
                                             break;
                                         else
+                                        {
                                             MessageBox.Show(SystemVariables.PasswordFailure, SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation);
+                                            _authorizationViewModel.Password = null;
+                                        }
                                     }
 
                                     AuthorizeTrackingEntity at = new AuthorizeTrackingEntity();
@@ -1539,6 +1542,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                             {
                                 if (this.EventOpenAuthorization != null)
                                 {
+                                    this._authorizationViewModel = new AuthorizationViewModel(AuthorizationType.User);
                                     this._authorizationViewModel.WindowTitle = "Amount " + this._authorizationViewModel.WindowTitle;
                                     this._authorizationViewModel.UserList = new ObservableCollection<UserEntity>((new List<UserEntity>(await this._commonAccessDB.GetARUsers())).Where<UserEntity>(a => a.IsAdmin || a.ARPriceChangeAllowed));
                                     while (true)
