@@ -196,10 +196,8 @@ namespace Palladium.ViewModels.AccountsReceivable
                 IsToolStrip1Enabled = true;
                 IsCompanyEnabled = true;
 
-                // The payment button stays disabled after an import. It is set again only when
-                // lines are re-evaluated below.
                 if (IsToolPaymentVisible)
-                    IsToolPaymentEnabled = false;
+                    IsToolPaymentEnabled = true;
 
 
                 //12407 - Payment was allowed on an empty invoice
@@ -298,7 +296,7 @@ namespace Palladium.ViewModels.AccountsReceivable
                 IsCompanyEnabled = true;
 
                 if (IsToolPaymentVisible)
-                    IsToolPaymentEnabled = false;
+                    IsToolPaymentEnabled = true;
             }
         }
 
