@@ -662,9 +662,9 @@ namespace Palladium.ViewModels.AccountsReceivable
                     // Overwritten on each line, so the images button reflects only the last line's
                     // image count.
                     IsViewImagesEnabled = resultCount > 0 ? true : false;
-                    // Each line takes only the first dimension row with its line number. The line
-                    // then gets a new GUID, and the dimension profile is tied to that GUID rather
-                    // than to the loaded one.
+                    // Each line takes every dimension row with its line number. The line then
+                    // gets a new GUID, and the dimension profile is tied to that GUID rather than
+                    // to the loaded one.
                     var value = dimensionList.Where(x => x.DocLineNo == SalesEntities[i].LineNumber).FirstOrDefault();
 
                     if (dimensionList != null && dimensionList.Count() > 0 && value != null)
@@ -672,14 +672,17 @@ namespace Palladium.ViewModels.AccountsReceivable
                         SalesEntities[i].TransactionFieldGUID = Guid.NewGuid();
                         LineDimensionProfileEntity lineDimension = new LineDimensionProfileEntity();
                         lineDimension.DocGUID = SalesEntities[i].TransactionFieldGUID;
-                        DimensionsEntity dimension = new DimensionsEntity();
-                        dimension.LineNo = value.DimLineNo;
-                        dimension.ColNo = value.DimColNo;
-                        dimension.Value = value.Value;
-                        dimension.ColHeading = value.DimColHeading;
-                        dimension.Visible = value.IsVisible;
-                        dimension.AllowEditing = value.IsAllowEditing;
-                        lineDimension.ProfileItems.Add(dimension);
+                        foreach (var dimRow in dimensionList.Where(x => x.DocLineNo == SalesEntities[i].LineNumber))
+                        {
+                            DimensionsEntity dimension = new DimensionsEntity();
+                            dimension.LineNo = dimRow.DimLineNo;
+                            dimension.ColNo = dimRow.DimColNo;
+                            dimension.Value = dimRow.Value;
+                            dimension.ColHeading = dimRow.DimColHeading;
+                            dimension.Visible = dimRow.IsVisible;
+                            dimension.AllowEditing = dimRow.IsAllowEditing;
+                            lineDimension.ProfileItems.Add(dimension);
+                        }
                         DimensionsList.Add(lineDimension);
                     }
                 }
