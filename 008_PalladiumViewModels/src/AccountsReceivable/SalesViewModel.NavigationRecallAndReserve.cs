@@ -477,36 +477,37 @@ namespace Palladium.ViewModels.AccountsReceivable
                     {
                         DataTable dt = lineDocumentViewModel.DataTableFromGridOptional.Copy();
 
-                        // Table rows are written back by index into SalesEntities, so row i must
-                        // be the same grid line i; rows with no part number are skipped and null
-                        // or empty fields become empty strings.
+                        // Table rows are written back by index into the grid lines with part
+                        // numbers, since only those were sent to the dialog; rows with no part
+                        // number are skipped and null or empty fields become empty strings.
+                        List<SalesEntity> numberedLines = this.SalesEntities.Where(x => !string.IsNullOrEmpty(x.Number)).ToList();
                         for (int i = 0; i < dt.Rows.Count; i++)
                         {
                             if (!string.IsNullOrEmpty(dt.Rows[i]["Number"].ToString()))
                             {
-                                this.SalesEntities[i].Line1 = string.IsNullOrEmpty(dt.Rows[i]["Field1"].ToString()) ? string.Empty : dt.Rows[i]["Field1"].ToString();
-                                this.SalesEntities[i].Line2 = string.IsNullOrEmpty(dt.Rows[i]["Field2"].ToString()) ? string.Empty : dt.Rows[i]["Field2"].ToString();
-                                this.SalesEntities[i].Line3 = string.IsNullOrEmpty(dt.Rows[i]["Field3"].ToString()) ? string.Empty : dt.Rows[i]["Field3"].ToString();
-                                this.SalesEntities[i].Line4 = string.IsNullOrEmpty(dt.Rows[i]["Field4"].ToString()) ? string.Empty : dt.Rows[i]["Field4"].ToString();
-                                this.SalesEntities[i].Line5 = string.IsNullOrEmpty(dt.Rows[i]["Field5"].ToString()) ? string.Empty : dt.Rows[i]["Field5"].ToString();
-                                this.SalesEntities[i].Line6 = string.IsNullOrEmpty(dt.Rows[i]["Field6"].ToString()) ? string.Empty : dt.Rows[i]["Field6"].ToString();
-                                this.SalesEntities[i].Line7 = string.IsNullOrEmpty(dt.Rows[i]["Field7"].ToString()) ? string.Empty : dt.Rows[i]["Field7"].ToString();
-                                this.SalesEntities[i].Line8 = string.IsNullOrEmpty(dt.Rows[i]["Field8"].ToString()) ? string.Empty : dt.Rows[i]["Field8"].ToString();
-                                this.SalesEntities[i].Line9 = string.IsNullOrEmpty(dt.Rows[i]["Field9"].ToString()) ? string.Empty : dt.Rows[i]["Field9"].ToString();
-                                this.SalesEntities[i].Line10 = string.IsNullOrEmpty(dt.Rows[i]["Field10"].ToString()) ? string.Empty : dt.Rows[i]["Field10"].ToString();
-                                this.SalesEntities[i].Line11 = string.IsNullOrEmpty(dt.Rows[i]["Field11"].ToString()) ? string.Empty : dt.Rows[i]["Field11"].ToString();
-                                this.SalesEntities[i].Line12 = string.IsNullOrEmpty(dt.Rows[i]["Field12"].ToString()) ? string.Empty : dt.Rows[i]["Field12"].ToString();
+                                numberedLines[i].Line1 = string.IsNullOrEmpty(dt.Rows[i]["Field1"].ToString()) ? string.Empty : dt.Rows[i]["Field1"].ToString();
+                                numberedLines[i].Line2 = string.IsNullOrEmpty(dt.Rows[i]["Field2"].ToString()) ? string.Empty : dt.Rows[i]["Field2"].ToString();
+                                numberedLines[i].Line3 = string.IsNullOrEmpty(dt.Rows[i]["Field3"].ToString()) ? string.Empty : dt.Rows[i]["Field3"].ToString();
+                                numberedLines[i].Line4 = string.IsNullOrEmpty(dt.Rows[i]["Field4"].ToString()) ? string.Empty : dt.Rows[i]["Field4"].ToString();
+                                numberedLines[i].Line5 = string.IsNullOrEmpty(dt.Rows[i]["Field5"].ToString()) ? string.Empty : dt.Rows[i]["Field5"].ToString();
+                                numberedLines[i].Line6 = string.IsNullOrEmpty(dt.Rows[i]["Field6"].ToString()) ? string.Empty : dt.Rows[i]["Field6"].ToString();
+                                numberedLines[i].Line7 = string.IsNullOrEmpty(dt.Rows[i]["Field7"].ToString()) ? string.Empty : dt.Rows[i]["Field7"].ToString();
+                                numberedLines[i].Line8 = string.IsNullOrEmpty(dt.Rows[i]["Field8"].ToString()) ? string.Empty : dt.Rows[i]["Field8"].ToString();
+                                numberedLines[i].Line9 = string.IsNullOrEmpty(dt.Rows[i]["Field9"].ToString()) ? string.Empty : dt.Rows[i]["Field9"].ToString();
+                                numberedLines[i].Line10 = string.IsNullOrEmpty(dt.Rows[i]["Field10"].ToString()) ? string.Empty : dt.Rows[i]["Field10"].ToString();
+                                numberedLines[i].Line11 = string.IsNullOrEmpty(dt.Rows[i]["Field11"].ToString()) ? string.Empty : dt.Rows[i]["Field11"].ToString();
+                                numberedLines[i].Line12 = string.IsNullOrEmpty(dt.Rows[i]["Field12"].ToString()) ? string.Empty : dt.Rows[i]["Field12"].ToString();
                             }
                         }
 
                         if (attrs == true)
                         {
                             List<OptDocLinesGridDataFillEntity> dbLines = new List<OptDocLinesGridDataFillEntity>();
-                            // The database rows take their line number from SalesEntities by the
-                            // same index, so the table must not hold more rows than the grid.
+                            // The database rows take their line number from the part-numbered
+                            // grid line at the same index.
                             for (int i = 0; i < lineDocumentViewModel.DataTableFromGridOptional.Rows.Count; i++)
                             {
-                                dbLines.Add(new OptDocLinesGridDataFillEntity { Field1 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field1"].ToString(), Field2 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field2"].ToString(), Field3 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field3"].ToString(), Field4 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field4"].ToString(), Field5 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field5"].ToString(), Field6 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field6"].ToString(), Field7 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field7"].ToString(), Field8 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field8"].ToString(), Field9 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field9"].ToString(), Field10 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field10"].ToString(), Field11 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field11"].ToString(), Field12 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field12"].ToString(), DocID = this.DocNumber, LineNo = this.SalesEntities[i].LineNumber });
+                                dbLines.Add(new OptDocLinesGridDataFillEntity { Field1 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field1"].ToString(), Field2 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field2"].ToString(), Field3 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field3"].ToString(), Field4 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field4"].ToString(), Field5 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field5"].ToString(), Field6 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field6"].ToString(), Field7 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field7"].ToString(), Field8 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field8"].ToString(), Field9 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field9"].ToString(), Field10 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field10"].ToString(), Field11 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field11"].ToString(), Field12 = lineDocumentViewModel.DataTableFromGridOptional.Rows[i]["Field12"].ToString(), DocID = this.DocNumber, LineNo = numberedLines[i].LineNumber });
                             }
 
                             await this._salesDB.OptDocLinesUpdate(dbLines);
@@ -744,7 +745,7 @@ namespace Palladium.ViewModels.AccountsReceivable
 
                     // Dimension rows are matched to grid lines by zero-based position, so
                     // DocLineNo must count from 0 in the same order the recurring lines were added
-                    // above; only the first match per line is used.
+                    // above; all matches for a line are added to its profile.
                     InvoiceDocDimensionsEntity docDimensions = invoiceDocDimensionsEntity.Where(x => x.DocLineNo == i).FirstOrDefault();
 
                     if (docDimensions != null)
@@ -754,15 +755,18 @@ namespace Palladium.ViewModels.AccountsReceivable
                         LineDimensionProfileEntity lineDimensionProfileEntity = new LineDimensionProfileEntity();
                         lineDimensionProfileEntity.DocGUID = this.SalesEntities[i].DimensionGUID;
 
-                        DimensionsEntity dimension = new DimensionsEntity();
-                        dimension.LineNo = docDimensions.DimLineNo;
-                        dimension.ColNo = docDimensions.DimColNo;
-                        dimension.Value = docDimensions.Value;
-                        dimension.ColHeading = docDimensions.DimColHeading;
-                        dimension.Visible = docDimensions.IsVisible;
-                        dimension.AllowEditing = docDimensions.IsAllowEditing;
+                        foreach (InvoiceDocDimensionsEntity docDimension in invoiceDocDimensionsEntity.Where(x => x.DocLineNo == i))
+                        {
+                            DimensionsEntity dimension = new DimensionsEntity();
+                            dimension.LineNo = docDimension.DimLineNo;
+                            dimension.ColNo = docDimension.DimColNo;
+                            dimension.Value = docDimension.Value;
+                            dimension.ColHeading = docDimension.DimColHeading;
+                            dimension.Visible = docDimension.IsVisible;
+                            dimension.AllowEditing = docDimension.IsAllowEditing;
 
-                        lineDimensionProfileEntity.ProfileItems.Add(dimension);
+                            lineDimensionProfileEntity.ProfileItems.Add(dimension);
+                        }
 
                         this.DimensionsList.Add(lineDimensionProfileEntity);
                     }
