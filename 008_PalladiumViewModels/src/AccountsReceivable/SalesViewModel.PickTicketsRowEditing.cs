@@ -161,9 +161,7 @@ namespace Palladium.ViewModels.AccountsReceivable
         {
             if (_isShowNotPickedWarning)
             {
-                // The box offers only OK, so it can never return No, and the clear-form branch
-                // beneath it cannot be reached.
-                if (MessageBox.Show(string.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Asterisk) == DialogResult.No)
+                if (MessageBox.Show(string.Format(ExceptionMessage.PickedTicketsStatusMessage, SystemVariables.PL_MessageDisplay), SystemVariables.ApplicationProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk) == DialogResult.No)
                 {
                     await ClearForm(true, true);
                     return;
