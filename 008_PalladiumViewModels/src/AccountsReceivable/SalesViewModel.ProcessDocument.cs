@@ -1043,8 +1043,8 @@ namespace Palladium.ViewModels.AccountsReceivable
 
             // The delivery-method setting is fetched again and must still mark the method as a
             // courier-enabled sales order before parcels are written. The save number assigned
-            // above is used.
-            if ((_transactionType == ARSalesType.SalesInvoice || _transactionType == ARSalesType.Layby) && SelectedDeliveryMethod != null && sisidWeightCapture != null)
+            // above is used. A document converted to a quote skips this step.
+            if ((_transactionType == ARSalesType.SalesInvoice || _transactionType == ARSalesType.Layby) && !isConvert && SelectedDeliveryMethod != null && sisidWeightCapture != null)
             {
                 var loEnvSetting = await _salesDB.GetEnvironmentSetting(SelectedDeliveryMethod);
                 if (loEnvSetting != null && loEnvSetting.IsEnableEnvironment && loEnvSetting.IsSalesOrder)
