@@ -589,11 +589,11 @@ namespace Palladium.ViewModels.CRM
                 {
                     // Case-insensitive substring match on name or description. For example, "pen"
                     // matches a status named "Pending".
-                    ActivityActionsStatusEntities = new ObservableCollection<ActivityActionsStatusEntity>(ActivityActionsStatusDataEntities.Where(a => (a.StatusType.ToLower().Contains(SearchText.ToLower()) || a.StatusDescription.ToLower().Contains(SearchText.ToLower())) && (a.IsInactive == false)));
+                    ActivityActionsStatusEntities = new ObservableCollection<ActivityActionsStatusEntity>(ActivityActionsStatusDataEntities.Where(a => (a.StatusType.ToLower().Contains(SearchText.ToLower()) || (a.StatusDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())) && (a.IsInactive == false)));
                 }
                 else
                 {
-                    ActivityActionsStatusEntities = new ObservableCollection<ActivityActionsStatusEntity>(ActivityActionsStatusDataEntities.Where(a => (a.StatusType.ToLower().Contains(SearchText.ToLower()) || a.StatusDescription.ToLower().Contains(SearchText.ToLower()))));
+                    ActivityActionsStatusEntities = new ObservableCollection<ActivityActionsStatusEntity>(ActivityActionsStatusDataEntities.Where(a => (a.StatusType.ToLower().Contains(SearchText.ToLower()) || (a.StatusDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower()))));
                 }
             }
             else if (ActivityActionsStatusDataEntities != null && ActivityActionsStatusDataEntities.Count > 0 && (string.IsNullOrEmpty(SearchText)))
