@@ -552,16 +552,16 @@ namespace Palladium.ViewModels.CRM
                 if (IsInactiveShow == true)
                 {
                     // The match ignores case and checks the name or the description. For example
-                    // "hi" matches "HIGH". A null name or description throws.
+                    // "hi" matches "HIGH". A null name throws; a null description counts as empty.
                     ActivityPriorityEntities = new ObservableCollection<ActivityPriorityEntity>(
                     ActivityPriorityDataEntities.Where(a => (a.PriorityType.ToLower().Contains(SearchText.ToLower()) ||
-                    a.PriorityDescription.ToLower().Contains(SearchText.ToLower())) && a.IsInactive == false));
+                    (a.PriorityDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())) && a.IsInactive == false));
                 }
                 else
                 {
                     ActivityPriorityEntities = new ObservableCollection<ActivityPriorityEntity>(
                     ActivityPriorityDataEntities.Where(a => a.PriorityType.ToLower().Contains(SearchText.ToLower()) ||
-                    a.PriorityDescription.ToLower().Contains(SearchText.ToLower())));
+                    (a.PriorityDescription ?? string.Empty).ToLower().Contains(SearchText.ToLower())));
                 }
             }
             else if (ActivityPriorityDataEntities != null && ActivityPriorityDataEntities.Count > 0 && string.IsNullOrEmpty(SearchText))
