@@ -177,6 +177,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         async void BindVendors()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second request while a load is running does not start another one. It only
@@ -189,6 +190,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleInvContainerEntities = true;
 
                 // The database read and the progress loop run off the UI thread. Each event is
@@ -247,7 +249,8 @@ namespace Palladium.ViewModels.ControlPanel
             {
                 // Cleared even after a failure so the command can run again. _isReturn is not
                 // reset on failure, so the next successful load clears the progress text.
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
 
                 if (!_isReturn)
                 {
@@ -324,6 +327,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         async void ImportFile()
         {
+            bool ownsLoad = false;
             try
             {
                 // This shares the _isLoading flag with BindVendors, so an import is ignored while
@@ -334,6 +338,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
 
                 // An empty grid does nothing, and no message is shown.
                 if (InvContainerEntities.Count > 0)
@@ -350,12 +355,10 @@ namespace Palladium.ViewModels.ControlPanel
 
                         await Task.Run(async () =>
                         {
-                            // TransactionScope defaults to
-                            // TransactionScopeAsyncFlowOption.Suppress, so the ambient transaction
-                            // does not flow across the await inside the loop. The all-or-nothing
-                            // behaviour holds only if every ImportInvContainers call runs within
+                            // Async flow is enabled, so the ambient transaction flows across the
+                            // await inside the loop and every ImportInvContainers call runs within
                             // the scope's ambient context.
-                            using (var scope = new TransactionScope())
+                            using (var scope = new TransactionScope(TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 int itemIndex = 0;
                                 // The collection is read from the background thread. Rows must not
@@ -437,9 +440,8 @@ namespace Palladium.ViewModels.ControlPanel
 
                             string errorValues = importResult.Substring(importResult.IndexOf(':') + 1);
 
-                            // Only numbers 547 and 8152 get a message. Any other error number ends
-                            // the import with no message, after the progress text has been
-                            // cleared.
+                            // Numbers 547 and 8152 get their own message. Any other error number
+                            // shows the returned error text.
                             if (errorNo == 547)
                             {
                                 System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ImportInventoryContainerError547, errorValues), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
@@ -447,6 +449,10 @@ namespace Palladium.ViewModels.ControlPanel
                             else if (errorNo == 8152)
                             {
                                 System.Windows.Forms.MessageBox.Show(String.Format(SystemVariables.ImportError8152, errorValues), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                            }
+                            else
+                            {
+                                System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
                             }
                         }
                         else
@@ -473,7 +479,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
