@@ -353,12 +353,14 @@ namespace Palladium.ViewModels.ControlPanel
                         if (!String.IsNullOrEmpty(sqlError))
                         {
                             // Only error numbers 547 and 8152 get a specific message. Any other
-                            // number returns with no message, and a non-numeric value makes
+                            // number shows the returned error text, and a non-numeric value makes
                             // Convert.ToInt32 throw into the catch.
                             if (Convert.ToInt32(sqlError) == 547)
                                 MessageBox.Show(string.Format(SystemVariables.ImportContactError547, SystemVariables.PL_NameVendors, sqlErrorMessage), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             else if (Convert.ToInt32(sqlError) == 8152)
                                 MessageBox.Show(string.Format(SystemVariables.ImportError8152, sqlErrorMessage), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                            else
+                                MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             return;
                         }
                     }
