@@ -735,8 +735,7 @@ namespace Palladium.ViewModels.ControlPanel
                             short errorCode = Convert.ToInt16(importResult.Substring(importResult.ToLower().IndexOf(' ') + 1, importResult.IndexOf(':') - importResult.IndexOf(' ') - 1));
                             string strMagMessage = importResult.Substring(importResult.IndexOf(':') + 1);
                             // Only these two codes get their own warning text. Any other error
-                            // code reaches the return below with the status cleared and no message
-                            // shown.
+                            // code shows the returned error text.
                             if (errorCode == 547)
                             {
                                 MessageBox.Show(string.Format(SystemVariables.ImportInventoryError547, strMagMessage), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
@@ -746,6 +745,10 @@ namespace Palladium.ViewModels.ControlPanel
                             {
                                 MessageBox.Show(string.Format(SystemVariables.ImportError8152, strMagMessage), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                                 return;
+                            }
+                            else
+                            {
+                                MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             }
                         }
                         else
