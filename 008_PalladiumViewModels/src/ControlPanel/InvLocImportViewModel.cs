@@ -421,15 +421,19 @@ namespace Palladium.ViewModels.ControlPanel
                             int ErrorNumber = Convert.ToInt16(ImportResult.Substring(ImportResult.ToLower().IndexOf(' ') + 1, ImportResult.IndexOf(':') - ImportResult.IndexOf(' ') - 1));
                             string ErrorMsg = ImportResult.Substring(ImportResult.IndexOf(':') + 1);
 
-                            // Only error numbers 547 and 8152 get a message; any other number ends
-                            // the import with no dialog beyond clearing the progress text.
+                            // Error numbers 547 and 8152 get their own message; any other number
+                            // shows the returned error text.
                             if (ErrorNumber == 547)
                             {
                                 MessageBox.Show(string.Format(SystemVariables.ImportInventoryLocError547, ErrorMsg), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             }
-                            if (ErrorNumber == 8152)
+                            else if (ErrorNumber == 8152)
                             {
                                 MessageBox.Show(string.Format(SystemVariables.ImportError8152, ErrorMsg), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                            }
+                            else
+                            {
+                                MessageBox.Show(ImportResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             }
                         }
                         else
