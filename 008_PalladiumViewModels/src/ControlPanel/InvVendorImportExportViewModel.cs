@@ -209,6 +209,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         public async void BindInvVendor()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second call while a load is running returns at once. _isReturn marks that call
@@ -219,6 +220,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleInvVendorEntities = true;
 
                 await Task.Run(async () =>
@@ -263,9 +265,10 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                // Cleared on every exit. This includes the early return, but the flag was not set
-                // on that path.
-                _isLoading = false;
+                // Cleared only by the call that set it, so the early return leaves the running
+                // load's flag alone.
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                 {
                     if (EventUpdateProgressStatus != null)
@@ -361,6 +364,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void ImportFile()
         {
+            bool ownsLoad = false;
             try
             {
                 // The same flag guards BindInvVendor, so a list load and an import never run at
@@ -370,6 +374,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 int itemIndex = 0;
                 int insertCount = 0, updateCount = 0;
                 string result = string.Empty, importResult = string.Empty;
@@ -385,7 +390,7 @@ namespace Palladium.ViewModels.ControlPanel
                             // Every row is written inside one new transaction. Unless Complete is
                             // reached, disposing the scope rolls back all rows, so a failure on
                             // any row leaves nothing imported.
-                            using (TransactionScope transactionScope = new TransactionScope(TransactionScopeOption.RequiresNew, new System.Transactions.TransactionOptions() { IsolationLevel = System.Transactions.IsolationLevel.ReadUncommitted }))
+                            using (TransactionScope transactionScope = new TransactionScope(TransactionScopeOption.RequiresNew, new System.Transactions.TransactionOptions() { IsolationLevel = System.Transactions.IsolationLevel.ReadUncommitted }, TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 foreach (var item in InvVendorEntities)
                                 {
@@ -509,7 +514,8 @@ namespace Palladium.ViewModels.ControlPanel
             {
                 // Reset in finally so that a failed or cancelled import does not block later loads
                 // and imports.
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
         public async void UpdateBinding()
