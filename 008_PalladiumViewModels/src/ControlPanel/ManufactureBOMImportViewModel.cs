@@ -113,6 +113,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void BindManufactureBOM()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second request while one is running is ignored; _isReturn then stops the
@@ -124,6 +125,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleManufactureBOMEntities = true;
 
                 // The fetch and the progress loop run off the UI thread, so every event raised
@@ -186,7 +188,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
 
                 if (!_isReturn)
                 {
@@ -268,6 +271,7 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void ImportFile()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second click during a load or import does nothing.
@@ -277,6 +281,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 if (ManufactureBOMEntities != null)
                 {
                     if (ManufactureBOMEntities.Count > 0)
@@ -310,7 +315,7 @@ namespace Palladium.ViewModels.ControlPanel
                             // Every row joins one ambient transaction with a 20-minute timeout;
                             // unless Complete is reached, disposal rolls back every row written so
                             // far.
-                            using (System.Transactions.TransactionScope scope = new System.Transactions.TransactionScope(System.Transactions.TransactionScopeOption.Required, new TimeSpan(0, 20, 0)))
+                            using (System.Transactions.TransactionScope scope = new System.Transactions.TransactionScope(System.Transactions.TransactionScopeOption.Required, new TimeSpan(0, 20, 0), System.Transactions.TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 int itemIndex = 0;
 
@@ -390,7 +395,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                             // Takes the number between the first space and the first colon as the
                             // error code, so "Error 547: text" gives 547 and the message "text".
-                            // Codes other than 547 and 8152 show no message at all.
+                            // Codes other than 547 and 8152 show the returned error text.
                             int exceptionCode = Convert.ToInt16(importResult.Substring(importResult.ToLower().IndexOf(' ') + 1, importResult.IndexOf(':') - importResult.IndexOf(' ') - 1));
                             var exceptionMessage = importResult.Substring(importResult.IndexOf(':') + 2);
 
@@ -401,6 +406,10 @@ namespace Palladium.ViewModels.ControlPanel
                             else if (exceptionCode == 8152)
                             {
                                 MessageBox.Show(String.Format(SystemVariables.ImportError8152, exceptionMessage), SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                            }
+                            else
+                            {
+                                MessageBox.Show(importResult, SystemVariables.ApplicationProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             }
                         }
                         else
@@ -424,7 +433,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
