@@ -321,10 +321,11 @@ namespace Palladium.ViewModels.ControlPanel
 
         private async void GetDataFromDatabase()
         {
+            bool ownsLoad = false;
             try
             {
-                // A second call while a load is running returns at once. Its finally block still
-                // resets _isLoading to false, and _isReturn keeps that early exit from clearing
+                // A second call while a load is running returns at once. Its finally block leaves
+                // _isLoading to the running load, and _isReturn keeps that early exit from clearing
                 // the status text of the running load.
                 if (_isLoading)
                 {
@@ -333,6 +334,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisiblePriceList = true;
 
                 List<PriceListEntity> lstPriceLstEnt = null;
@@ -408,7 +410,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                     if (EventUpdateProgressStatus != null)
                         EventUpdateProgressStatus("");
@@ -575,6 +578,7 @@ namespace Palladium.ViewModels.ControlPanel
         private async void ImportDataToDatabase()
         {
                      
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -583,6 +587,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
 
                 int importResult = 0;
 
@@ -628,7 +633,7 @@ namespace Palladium.ViewModels.ControlPanel
                             // timeout. scope.Complete() is reached only after every row is
                             // processed, so an exception from any row, or running past the
                             // timeout, commits none of them.
-                            using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                            using (TransactionScope scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                             {
                                 foreach (PriceListEntity pl in PriceList)
                                 {                                   
@@ -679,7 +684,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }        
         
