@@ -216,6 +216,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void BindCombinedPriceLists()
         {
+            bool ownsLoad = false;
             try
             {
                 // A second request during a load is dropped. _isReturn stops that call's finally
@@ -226,6 +227,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 IsHeaderVisible = true;
 
                 await Task.Run(async () =>
@@ -380,7 +382,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn && EventUpdateProgressStatus != null)
                 {
                     EventUpdateProgressStatus(string.Empty);
@@ -443,16 +446,18 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void ImportFile()
         {
+            bool ownsLoad = false;
             try
             {
                 // The check for an empty grid comes after _isLoading is set. The finally block
-                // resets the flag on every exit path, including the early returns and a "No"
-                // answer.
+                // resets the flag on every exit path after it was set, including the early returns
+                // and a "No" answer.
                 if (_isLoading)
                 {
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
 
                 if (PriceListData == null || PriceListData.Rows.Count == 0)
                 {
@@ -485,7 +490,7 @@ namespace Palladium.ViewModels.ControlPanel
                     // before ts.Complete leaves the scope uncompleted, so no import is committed.
                     // Columns skipped with a message do not stop the commit.
                     using (var ts = new TransactionScope(TransactionScopeOption.Required,
-                        new TransactionOptions { IsolationLevel = System.Transactions.IsolationLevel.ReadUncommitted }))
+                        new TransactionOptions { IsolationLevel = System.Transactions.IsolationLevel.ReadUncommitted }, TransactionScopeAsyncFlowOption.Enabled))
                     {
                         // Starts at index 2 to skip Part Number and Description.
                         for (var records = 2; records < PriceListData.Columns.Count; records++)
@@ -586,7 +591,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (EventUpdateProgressStatus != null)
                 {
                     EventUpdateProgressStatus(string.Empty);
