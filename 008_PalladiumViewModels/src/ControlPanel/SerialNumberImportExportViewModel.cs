@@ -217,6 +217,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void GetDataFromDatabase()
         {
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -227,6 +228,7 @@ namespace Palladium.ViewModels.ControlPanel
                     return;
                 }
                 _isLoading = true;
+                ownsLoad = true;
                 IsVisibleSerialNumberTrackingEntityList = true;
                 // Maps the chosen description text back to its enum value; if no description
                 // matches, FirstOrDefault gives the enum's default value.
@@ -277,7 +279,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                 {
                     EventUpdateProgressStatus?.Invoke("");
@@ -359,11 +362,13 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void ImportToDatabase()
         {
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
                 return;
                 _isLoading = true;
+                ownsLoad = true;
                 var itemIndex = 0;
                 if (SerialNumberTrackingEntityList != null && SerialNumberTrackingEntityList.Count > 0)
                 {
@@ -379,9 +384,9 @@ System.Windows.Forms.MessageBoxIcon.Question) != System.Windows.Forms.DialogResu
 
                     await Task.Run(async () =>
                    {
-                       // The default TransactionScope flows only to the same thread, and the
-                       // awaits inside may resume on another one.
-                       using (var scope = new TransactionScope())
+                       // Async flow is enabled, because the awaits inside may resume on another
+                       // thread.
+                       using (var scope = new TransactionScope(TransactionScopeAsyncFlowOption.Enabled))
                        {
                            foreach (var item in SerialNumberTrackingEntityList)
                            {
@@ -435,7 +440,8 @@ System.Windows.Forms.MessageBoxIcon.Question) != System.Windows.Forms.DialogResu
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
