@@ -152,9 +152,9 @@ namespace Palladium.ViewModels.ControlPanel
 
         public VendorsContactsImportViewModel()
         {
-            // Sets a global value as a side effect of constructing this view model, which every
-            // reader of PL_HomeCurrencyCode then sees.
-            SystemVariables.PL_HomeCurrencyCode = "ZAR";
+            // Sets the global default only when no home currency is configured yet.
+            if (string.IsNullOrEmpty(SystemVariables.PL_HomeCurrencyCode))
+                SystemVariables.PL_HomeCurrencyCode = "ZAR";
             _vendorContactsImportDB = new VendorContactsImportDB();
             GetVendorsCommand = new RelayCommand(BindVendorContacts);
             LoadFileCommand = new RelayCommand(LoadFile);
@@ -172,6 +172,7 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void BindVendorContacts()
         {
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
@@ -181,6 +182,7 @@ namespace Palladium.ViewModels.ControlPanel
                 }
 
                 _isLoading = true;
+                ownsLoad = true;
 
                 IsVisibleVendorContactEntities = true;
 
@@ -223,7 +225,8 @@ namespace Palladium.ViewModels.ControlPanel
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
                 if (!_isReturn)
                 {
                     EventUpdateProgressStatus?.Invoke("");
@@ -299,11 +302,13 @@ namespace Palladium.ViewModels.ControlPanel
         /// </summary>
         private async void ImportFile()
         {
+            bool ownsLoad = false;
             try
             {
                 if (_isLoading)
                     return;
                 _isLoading = true;
+                ownsLoad = true;
                 int insertCount = 0;
                 int updateCount = 0;
                 int importRslt = 0;
@@ -329,7 +334,7 @@ namespace Palladium.ViewModels.ControlPanel
 
                     await Task.Run(async () =>
                     {
-                        using (var scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0)))
+                        using (var scope = new TransactionScope(TransactionScopeOption.Required, new TimeSpan(0, 15, 0), TransactionScopeAsyncFlowOption.Enabled))
                         {
                             foreach (var vendorContactEntity in VendorContactEntities)
                             {
@@ -379,8 +384,8 @@ namespace Palladium.ViewModels.ControlPanel
                         var intErrorNumber = Convert.ToInt16(importResult.Substring((importResult.ToLower().IndexOf(' ') + 1), (importResult.IndexOf(':') - importResult.IndexOf(' ') - 1)));
                         errorMessage = importResult.Substring(importResult.IndexOf(':') + 1);
 
-                        // Only errors 547 and 8152 get a message; other error numbers return
-                        // without telling the user anything.
+                        // Errors 547 and 8152 get their own message; other error numbers show
+                        // the returned error text.
                         if (intErrorNumber == 547)
                         {
                             System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportContactError547, SystemVariables.PL_NameVendors, errorMessage), SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK,
@@ -389,6 +394,11 @@ namespace Palladium.ViewModels.ControlPanel
                         else if (intErrorNumber == 8152)
                         {
                             System.Windows.Forms.MessageBox.Show(string.Format(SystemVariables.ImportError8152, errorMessage), SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK,
+   System.Windows.Forms.MessageBoxIcon.Warning);
+                        }
+                        else
+                        {
+                            System.Windows.Forms.MessageBox.Show(importResult, SystemVariables.ApplicationProductName, System.Windows.Forms.MessageBoxButtons.OK,
    System.Windows.Forms.MessageBoxIcon.Warning);
                         }
 
@@ -408,7 +418,8 @@ System.Windows.Forms.MessageBoxIcon.Information);
             }
             finally
             {
-                _isLoading = false;
+                if (ownsLoad)
+                    _isLoading = false;
             }
         }
 
